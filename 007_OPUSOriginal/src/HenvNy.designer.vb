@@ -1,0 +1,66 @@
+Partial Class HenvNy
+    Inherits OPUS.UI.General.frmBase
+#Region "Windows Form Designer generated code "
+	Public WithEvents cmdExBrev As OPUS.UI.General.OpusButton
+	Public WithEvents cmdTekster As OPUS.UI.General.OpusButton
+	Public WithEvents _InnhT_2 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _InnhT_1 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _InnhT_0 As OPUS.UI.General.OpusTextBox
+	Public WithEvents cmdMinusKomm As OPUS.UI.General.OpusButton
+	Public WithEvents cmdPlussKomm As OPUS.UI.General.OpusButton
+	Public WithEvents cmdPlussKat As OPUS.UI.General.OpusButton
+	Public WithEvents cmdMinusKat As OPUS.UI.General.OpusButton
+	Public WithEvents lstGruppe As OPUS.UI.General.OpusListBox
+	Public WithEvents lstKommune As OPUS.UI.General.OpusListBox
+	Public WithEvents _pbTil_1 As OPUS.UI.General.OpusButton
+	Public WithEvents _pbTil_0 As OPUS.UI.General.OpusButton
+	Public WithEvents _pbTil_2 As OPUS.UI.General.OpusButton
+	Public WithEvents txtSpesialister As OPUS.UI.General.OpusTextBox
+	Public WithEvents lblGruppe As OPUS.UI.General.OpusLabel
+	Public WithEvents lblKommune As OPUS.UI.General.OpusLabel
+	Public WithEvents lAdr1 As OPUS.UI.General.OpusLabel
+	Public WithEvents lPoststed As OPUS.UI.General.OpusLabel
+	Public WithEvents lPostnr As OPUS.UI.General.OpusLabel
+	Public WithEvents lAdr2 As OPUS.UI.General.OpusLabel
+	Public WithEvents lNavn As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label4_0 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label3_0 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label2_0 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_0 As OPUS.UI.General.OpusLabel
+	Public WithEvents Frame2 As OPUS.UI.General.OpusGroupBox
+	Public WithEvents _Label4_5 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label4_4 As OPUS.UI.General.OpusLabel
+	Public WithEvents lPForesatt As OPUS.UI.General.OpusLabel
+	Public WithEvents lFDato As OPUS.UI.General.OpusLabel
+	Public WithEvents lKommNavn As OPUS.UI.General.OpusLabel
+	Public WithEvents lKommNr As OPUS.UI.General.OpusLabel
+	Public WithEvents lPMob As OPUS.UI.General.OpusLabel
+	Public WithEvents lPTel2 As OPUS.UI.General.OpusLabel
+	Public WithEvents lPTel1 As OPUS.UI.General.OpusLabel
+	Public WithEvents lPPoststed As OPUS.UI.General.OpusLabel
+	Public WithEvents lPPostnr As OPUS.UI.General.OpusLabel
+	Public WithEvents lPAdr2 As OPUS.UI.General.OpusLabel
+	Public WithEvents lPAdr1 As OPUS.UI.General.OpusLabel
+	Public WithEvents lPasnr As OPUS.UI.General.OpusLabel
+	Public WithEvents lPNavn As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label4_1 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label3_1 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label2_1 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_1 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label4_2 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label4_3 As OPUS.UI.General.OpusLabel
+	Public WithEvents Frame1 As OPUS.UI.General.OpusGroupBox
+	Public WithEvents cmdSave As OPUS.UI.General.OpusButton
+	Public WithEvents cmdClose As OPUS.UI.General.OpusButton
+	Public WithEvents lstFunn As OPUS.UI.General.OpusCheckedListBox
+	Public WithEvents lstAarsak As OPUS.UI.General.OpusCheckedListBox
+	Public WithEvents _lbl_2 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lbl_1 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lbl_0 As OPUS.UI.General.OpusLabel
+	Public WithEvents InnhT As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+	Public WithEvents Label1 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+	Public WithEvents Label2 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+	Public WithEvents Label3 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+	Public WithEvents Label4 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+#End Region
+End Class

@@ -1,0 +1,46 @@
+Partial Class Journal
+    Inherits OPUS.UI.General.frmBase
+    Friend WithEvents mnuRemittanceCancel As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuShowDialogue As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPrintDialogue As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuValidateTVR2008 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuJourKjOrtBilde As ContextMenu
+    Friend WithEvents mnuJourBildeSeEndre As MenuItem
+    Friend WithEvents mnuJourBildeListe As MenuItem
+    Friend WithEvents mnuChangeDivision As ContextMenu
+    Friend WithEvents mnuChangeDiv As MenuItem
+    Friend WithEvents mNormalDiv As MenuItem
+    Friend WithEvents mPatientDiv As MenuItem
+    Friend WithEvents mFKDiv As MenuItem
+    Friend WithEvents mIncrCompDiv As MenuItem
+    Friend WithEvents mAldre65 As MenuItem
+    Friend WithEvents mTerapi As ContextMenu
+    Friend WithEvents mTGen As MenuItem
+    Friend WithEvents mTEndo As MenuItem
+    Friend WithEvents mTPerio As MenuItem
+    Friend WithEvents mnuTkPopup As ContextMenu
+    Friend WithEvents mnuTkSoknad As MenuItem
+    Friend WithEvents mnuTkSoknadTillegg As MenuItem
+    Friend WithEvents mnuTkDelOppgjor As MenuItem
+    Friend WithEvents mnuTkOppgjor As MenuItem
+    Friend WithEvents mnuTkDelregning As MenuItem
+    Friend WithEvents mnuTkRegning As MenuItem
+    Private WithEvents mnuJournalHidden As ContextMenu
+    Friend WithEvents mnuShowJournalID As MenuItem
+    Friend WithEvents KariesM As ContextMenu
+    Friend WithEvents _mKaries_1 As MenuItem
+    Friend WithEvents _mKaries_2 As MenuItem
+    Friend WithEvents _mKaries_3 As MenuItem
+    Friend WithEvents _mKaries_4 As MenuItem
+    Friend WithEvents _mKaries_5 As MenuItem
+    Friend WithEvents _mKaries_6 As MenuItem
+    Friend WithEvents mFunn As ContextMenu
+    Friend WithEvents mFGen As MenuItem
+    Friend WithEvents mFEndo As MenuItem
+    Friend WithEvents mFPerio As MenuItem
+    Friend WithEvents TidlM As ContextMenu
+    Friend WithEvents TAmalgamM As MenuItem
+    Friend WithEvents TannfargetM As MenuItem
+    Friend WithEvents TFasadeM As MenuItem
+    Friend WithEvents TFissurM As MenuItem
+End Class

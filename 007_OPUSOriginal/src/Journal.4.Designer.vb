@@ -1,0 +1,44 @@
+Partial Class Journal
+    Inherits OPUS.UI.General.frmBase
+    Friend WithEvents TMidlM As System.Windows.Forms.MenuItem
+    Friend WithEvents TGullM As System.Windows.Forms.MenuItem
+    Friend WithEvents TPorsM As System.Windows.Forms.MenuItem
+    Friend WithEvents TKroneM As System.Windows.Forms.MenuItem
+    Friend WithEvents TBropilarM As System.Windows.Forms.MenuItem
+    Friend WithEvents TBroleddM As System.Windows.Forms.MenuItem
+    Friend WithEvents TProteseM As System.Windows.Forms.MenuItem
+    Friend WithEvents TEndodoM As System.Windows.Forms.MenuItem
+    Friend WithEvents TImplantatM As System.Windows.Forms.MenuItem
+    Friend WithEvents mStatus As System.Windows.Forms.ContextMenu
+    Friend WithEvents MotEpikrise As System.Windows.Forms.MenuItem
+    Friend WithEvents MotHenvisning As System.Windows.Forms.MenuItem
+    Friend WithEvents mChangeRefDentist As System.Windows.Forms.MenuItem
+    Friend WithEvents GenEpikrise As System.Windows.Forms.MenuItem
+    Friend WithEvents mIkkeInnkGrKap As System.Windows.Forms.MenuItem
+    Friend WithEvents mIkkeInnkIflPlan As System.Windows.Forms.MenuItem
+    Friend WithEvents mFerdig As System.Windows.Forms.MenuItem
+    Friend WithEvents mIkkeMøtt As System.Windows.Forms.MenuItem
+    Friend WithEvents mNeiTakk As System.Windows.Forms.MenuItem
+    Friend WithEvents mSluttet As System.Windows.Forms.MenuItem
+    Friend WithEvents mDød As System.Windows.Forms.MenuItem
+    Friend WithEvents VelgM As System.Windows.Forms.ContextMenu
+    Friend WithEvents AvbrytM As System.Windows.Forms.MenuItem
+    Friend WithEvents Sep1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MerkMTSettM As System.Windows.Forms.MenuItem
+    Friend WithEvents Merk28M As System.Windows.Forms.MenuItem
+    Friend WithEvents MerkOverM As System.Windows.Forms.MenuItem
+    Friend WithEvents MerkUnderM As System.Windows.Forms.MenuItem
+    Friend WithEvents mUtførtUtskr As System.Windows.Forms.ContextMenu
+    Friend WithEvents mnuPrintLists As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPrintMaterialList As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPrintTreatmList As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPrintXrayList As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPrintAllAboveList As System.Windows.Forms.MenuItem
+    Friend WithEvents JournalM As System.Windows.Forms.MenuItem
+    Friend WithEvents mHenvisning As System.Windows.Forms.MenuItem
+    Friend WithEvents mHenvisningOrto As System.Windows.Forms.MenuItem
+    Friend WithEvents mTeknikerseddel As System.Windows.Forms.MenuItem
+    Friend WithEvents mEpikrise As System.Windows.Forms.MenuItem
+    Friend WithEvents mEpiEndo As System.Windows.Forms.MenuItem
+    Friend WithEvents mEpiPerio As System.Windows.Forms.MenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class Journal
+    Inherits OPUS.UI.General.frmBase
+
+    Friend WithEvents chkVis2_13 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_12 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_11 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_10 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_9 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_6 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_5 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_4 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_3 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVis2_1 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVisStatus As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVisFilters As System.Windows.Forms.CheckBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents pnlFilterFromToDate As System.Windows.Forms.Panel
+    Friend WithEvents Status1 As AxStatusCtrl.AxStatus
+    Friend WithEvents pic2 As System.Windows.Forms.Panel
+    Friend WithEvents kjTraume As System.Windows.Forms.TextBox
+    Friend WithEvents kjAgenesier As System.Windows.Forms.TextBox
+    Friend WithEvents cboRefusjon As System.Windows.Forms.ComboBox
+    Friend WithEvents kjDato As System.Windows.Forms.TextBox
+    Friend WithEvents kjResorpsjon As System.Windows.Forms.TextBox
+    Friend WithEvents kjEskenr As System.Windows.Forms.TextBox
+    Friend WithEvents kjHenvist As System.Windows.Forms.TextBox
+    Friend WithEvents kjTotBel As System.Windows.Forms.TextBox
+    Friend WithEvents kjRefBel As System.Windows.Forms.TextBox
+    Friend WithEvents kjDato2 As System.Windows.Forms.TextBox
+    Friend WithEvents kjFerdigDato As System.Windows.Forms.TextBox
+    Friend WithEvents kjBetBel As System.Windows.Forms.TextBox
+    Friend WithEvents kjOppgjBel As System.Windows.Forms.TextBox
+    Friend WithEvents kjTann3 As System.Windows.Forms.PictureBox
+    Friend WithEvents kjBilde As System.Windows.Forms.PictureBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents kjTann2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,47 @@
+Partial Class Journal
+    Inherits OPUS.UI.General.frmBase
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents kjTann1 As System.Windows.Forms.PictureBox
+    Friend WithEvents kjTann0 As System.Windows.Forms.PictureBox
+    Friend WithEvents cboDato2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents cboDato1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents PicDiagOrto As System.Windows.Forms.Panel
+    Friend WithEvents cmdKjOrt5 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt4 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt3 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt2 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt1 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt0 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt6 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt14 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt20 As System.Windows.Forms.Button
+    Friend WithEvents PicUtfOrto As System.Windows.Forms.Panel
+    Friend WithEvents cmdKjOrt19 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt18 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt17 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt16 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt15 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt13 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt12 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt11 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt21 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt10 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt9 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt8 As System.Windows.Forms.Button
+    Friend WithEvents cmdKjOrt7 As System.Windows.Forms.Button
+    Friend WithEvents PanelDiag As System.Windows.Forms.Panel
+    Friend WithEvents cmdDiag16 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag8 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag13 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag15 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag14 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag3 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag2 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag4 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag5 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag9 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag10 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag11 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag12 As System.Windows.Forms.Button
+    Friend WithEvents cmdDiag6 As System.Windows.Forms.Button
+End Class

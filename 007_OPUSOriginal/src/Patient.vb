@@ -1,0 +1,6 @@
+''' <summary>
+''' This declaration adds no members or behaviour to Patient.
+''' </summary>
+Friend Class Patient
+
+End Class

@@ -1,0 +1,10 @@
+Imports OPUS.Original
+Namespace Global.RALLAVIK.Original
+''' <summary>
+''' Controls bind by DataField name, so source columns must keep those names.
+''' </summary>
+Public Class rptNAV080704_2019C2
+
+
+End Class
+End Namespace

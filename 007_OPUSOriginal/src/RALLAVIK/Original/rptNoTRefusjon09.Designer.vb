@@ -1,0 +1,84 @@
+Imports OPUS.Original
+Namespace Global.RALLAVIK.Original
+Partial Public Class rptNoTRefusjon09
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+    Friend WithEvents Line89 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line90 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line91 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line92 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line10 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line16 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line98 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line37 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line14 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label17 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblTitle1 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line145 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label19 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label20 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label23 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line155 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line156 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label28 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label32 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblAddress As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label34 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblDentistName As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line163 As DataDynamics.ActiveReports.Line
+    Friend WithEvents lblDentistAddress As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblIssueDate As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line173 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line174 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label51 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label52 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label53 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line175 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line171 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line176 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label55 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label57 As DataDynamics.ActiveReports.Label
+    Friend WithEvents txtSumTotal As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents Line178 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line180 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label58 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label59 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line182 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line183 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label60 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label61 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label62 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label63 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label64 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label65 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblTitle2 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line184 As DataDynamics.ActiveReports.Line
+    Friend WithEvents lblICD10 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label67 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblDiagnosis As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label69 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label70 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line2 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line158 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line66 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line185 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line35 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line186 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line187 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line188 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line189 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line190 As DataDynamics.ActiveReports.Line
+    Friend WithEvents txtDate19 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtDate15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtDate16 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtDate17 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtDate18 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtOwnRisk15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate16 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText16 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund16 As DataDynamics.ActiveReports.TextBox
+End Class
+End Namespace

@@ -1,0 +1,62 @@
+Partial Class Reseptutskrift
+
+    Inherits OPUS.UI.General.frmBase
+
+    Private WithEvents cmdPriority As OPUS.UI.General.OpusButton
+    Private WithEvents cmdNew As OPUS.UI.General.OpusButton
+    Private WithEvents cmdNewSpec As OPUS.UI.General.OpusButton
+    Private WithEvents cmdSave As OPUS.UI.General.OpusButton
+    Private WithEvents cmdDelete As OPUS.UI.General.OpusButton
+    Private WithEvents txtSpecQuantity1 As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtSpecQuantity2 As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtSpecType As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtSpecStrength1 As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtSpecDesc As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtSpecTimes As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtSpecInterval As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtSpecName As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtSpecStrength2 As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtSpecSaveAs As OPUS.UI.General.OpusTextBox
+    Private WithEvents lblSpecQuantity1 As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecQuantity2 As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecName As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecType As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecStrength1 As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecStrength2 As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecDesc As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecTimes1 As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecTimes2 As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecInterval2 As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecInterval1 As OPUS.UI.General.OpusLabel
+    Private WithEvents lblSpecSaveAs As OPUS.UI.General.OpusLabel
+    Private WithEvents pnlSweden As OPUS.UI.General.OpusPanel
+    Private WithEvents pnlSwedishSpecial As OPUS.UI.General.OpusPanel
+    Private WithEvents txtArraySweden As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Private WithEvents _txtSweden_0 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtSweden_1 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtSweden_2 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtSweden_3 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtSweden_4 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtSweden_5 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtSweden_6 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtSweden_7 As OPUS.UI.General.OpusTextBox
+    Private WithEvents pnlDenmark As OPUS.UI.General.OpusPanel
+    Private WithEvents txtArrayDenmark As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Private WithEvents _txtDenmark_0 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtDenmark_1 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtDenmark_2 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtDenmark_3 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtDenmark_4 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtDenmark_5 As OPUS.UI.General.OpusTextBox
+    Private WithEvents grpFinland As OPUS.UI.General.OpusGroupBox
+    Private WithEvents txtArrayFinland As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Private WithEvents _txtFinland_0 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtFinland_1 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtFinland_2 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtFinland_3 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtFinland_4 As OPUS.UI.General.OpusTextBox
+    Private WithEvents _txtFinland_5 As OPUS.UI.General.OpusTextBox
+    Private WithEvents grpDefaultCountry As OPUS.UI.General.OpusGroupBox
+    Private WithEvents txtArrayDefault As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Private WithEvents _txtDefault_0 As OPUS.UI.General.OpusTextBox
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmEndreJrBel
+    Inherits OPUS.UI.General.frmBase
+
+End Class

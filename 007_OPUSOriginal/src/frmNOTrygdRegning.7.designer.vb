@@ -1,0 +1,67 @@
+Partial Friend Class frmNOTrygdRegning
+    Inherits OPUS.UI.General.frmBase
+#Region "Windows Form Designer generated code "
+  Public WithEvents Frame7 As OPUS.UI.General.OpusGroupBox
+  Public WithEvents lstDekningsgrad08F As OPUS.UI.General.OpusListBox
+  Public WithEvents lstDekningsgrad08 As OPUS.UI.General.OpusListBox
+  Public WithEvents _chkFrikort08_24 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _chkFrikort08_22 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _chkFrikort08_21 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _chkFrikort08_20 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _chkFrikort08_19 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _chkFrikort08_18 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _chkFrikort08_16 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _chkFrikort08_9 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _chkFrikort08_11 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _chkFrikort08_12 As OPUS.UI.General.OpusCheckBox
+  Public WithEvents _optType08_16 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_24 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_23 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_22 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_5 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_4 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_21 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_20 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_19 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_7 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_18 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_9 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_11 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_12 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_14 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_15 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_17 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_3 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents chkFrikort08 As Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray
+  Public WithEvents optType08 As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+  Public WithEvents chkSluttOppgjor As OPUS.UI.General.OpusCheckBox
+  Public WithEvents Frame8 As OPUS.UI.General.OpusGroupBox
+  Public WithEvents txtHPR As OPUS.UI.General.OpusTextBox
+  Public WithEvents OpusLabel2 As OPUS.UI.General.OpusLabel
+  Public WithEvents _optRettighet_1 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optRettighet_0 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents OpusLabel1 As OPUS.UI.General.OpusLabel
+  Public WithEvents optRettighet As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+  Public WithEvents Frame9 As OPUS.UI.General.OpusGroupBox
+  Public WithEvents _optDirekteGiro_1 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optDirekteGiro_0 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents OpusLabel3 As OPUS.UI.General.OpusLabel
+  Public WithEvents optDirekteGiro As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+  Public WithEvents _optType08_26 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_28 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_29 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents _optType08_25 As OPUS.UI.General.OpusRadioButton
+  Public WithEvents txtSykdomslistepunkt As OPUS.UI.General.OpusTextBox
+  Public WithEvents lblSykdomslistepunkt As OPUS.UI.General.OpusLabel
+  Friend WithEvents cboBehForm As OPUS.UI.General.OpusComboBox
+  Public WithEvents lblBehForm As OPUS.UI.General.OpusLabel
+  Friend WithEvents lstDato As OPUS.UI.General.OpusListBox
+  Friend WithEvents btnGetDentistHpr As OPUS.UI.General.OpusButton
+  Friend WithEvents btGetSpecialistHpr As OPUS.UI.General.OpusButton
+  Friend WithEvents frameYrke As OPUS.UI.General.OpusGroupBox
+  Public WithEvents OpusLabel5 As OPUS.UI.General.OpusLabel
+  Public WithEvents cboYrkeVedtakDato As OPUS.UI.General.OpusDateTimePickerNullable
+  Public WithEvents txtYrkeTenner As OPUS.UI.General.OpusTextBox
+  Public WithEvents OpusLabel4 As OPUS.UI.General.OpusLabel
+#End Region
+End Class

@@ -1,0 +1,67 @@
+Partial Class frmNOTrygdSoknad
+	Inherits OPUS.UI.General.frmBase
+#Region "Windows Form Designer generated code "
+	Public WithEvents txtFremtidigBeh As OPUS.UI.General.OpusTextBox
+	Public WithEvents lblFremtidgBeh As OPUS.UI.General.OpusLabel
+	Public WithEvents Frame14 As OPUS.UI.General.OpusGroupBox
+	Public WithEvents _SSTab2_TabPage5 As System.Windows.Forms.TabPage
+	Public WithEvents SSTab2 As OPUS.UI.General.OpusTabControl
+	Public WithEvents txtSum4 As OPUS.UI.General.OpusTextBox
+	Public WithEvents txtSum3 As OPUS.UI.General.OpusTextBox
+	Public WithEvents txtSum2 As OPUS.UI.General.OpusTextBox
+	Public WithEvents lblLinjer As OPUS.UI.General.OpusLabel
+	Public WithEvents lblSum4 As OPUS.UI.General.OpusLabel
+	Public WithEvents lblSum3 As OPUS.UI.General.OpusLabel
+	Public WithEvents lblSum2 As OPUS.UI.General.OpusLabel
+	Public WithEvents Frame5 As OPUS.UI.General.OpusGroupBox
+	Public WithEvents Frame0 As OPUS.UI.General.OpusGroupBox
+	Public WithEvents cmdPrint As OPUS.UI.General.OpusButton
+	Public WithEvents cmdOK As OPUS.UI.General.OpusButton
+	Public WithEvents cmdCancel As OPUS.UI.General.OpusButton
+	Public WithEvents _optPlanlagtUtfort_1 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optPlanlagtUtfort_0 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents Picture3 As OPUS.UI.General.OpusPanel
+	Public WithEvents Frame6 As OPUS.UI.General.OpusGroupBox
+	Public WithEvents lblPasPersNr As OPUS.UI.General.OpusLabel
+	Public WithEvents lblPasPersNrTxt As OPUS.UI.General.OpusLabel
+	Public WithEvents lblPasKommuneTxt As OPUS.UI.General.OpusLabel
+	Public WithEvents lblPasAdresseTxt As OPUS.UI.General.OpusLabel
+	Public WithEvents lblPasNavnTxt As OPUS.UI.General.OpusLabel
+	Public WithEvents lblPasNavn As OPUS.UI.General.OpusLabel
+	Public WithEvents lblPasKommune As OPUS.UI.General.OpusLabel
+	Public WithEvents lblPasAddresse As OPUS.UI.General.OpusLabel
+	Public WithEvents txtBegrunnelse As OPUS.UI.General.OpusTextBox
+	Public WithEvents cmdForrigeTannlege As OPUS.UI.General.OpusButton
+	Public WithEvents chkNyPasient As OPUS.UI.General.OpusCheckBox
+	Public WithEvents cmdGetICD10 As OPUS.UI.General.OpusButton
+	Public WithEvents txtICD10 As OPUS.UI.General.OpusTextBox
+	Public WithEvents txtDiagnose As OPUS.UI.General.OpusTextBox
+	Public WithEvents txtForrigeTannlege As OPUS.UI.General.OpusTextBox
+	Public WithEvents dtDatoSistFerdig As OPUS.UI.General.OpusDateTimePickerNullable
+	Public WithEvents lblBegrunnelse As OPUS.UI.General.OpusLabel
+	Public WithEvents lblICD10 As OPUS.UI.General.OpusLabel
+	Public WithEvents Line12 As OPUS.UI.General.OpusLabel
+	Public WithEvents lblDiagnose As OPUS.UI.General.OpusLabel
+	Public WithEvents lblForrigeTannlege As OPUS.UI.General.OpusLabel
+	Public WithEvents chkDatoSistFerdig As OPUS.UI.General.OpusCheckBox
+	Public WithEvents chkTilleggsSoknad As OPUS.UI.General.OpusCheckBox
+	Public WithEvents _optType_10 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optType_9 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optType_8 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optType_6 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optType_3 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optType_2 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optType_5 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optType_4 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _chkFrikort_10 As OPUS.UI.General.OpusCheckBox
+	Public WithEvents _chkFrikort_9 As OPUS.UI.General.OpusCheckBox
+	Public WithEvents _optType_7 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optType_14 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optType_15 As OPUS.UI.General.OpusRadioButton
+	Friend WithEvents TDBGrid As C1.Win.C1TrueDBGrid.C1TrueDBGrid
+	Public WithEvents chkFrikort As Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray
+	Public WithEvents chkVedlegg As Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray
+	Public WithEvents optPlanlagtUtfort As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+	Public WithEvents optType As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+#End Region 
+End Class

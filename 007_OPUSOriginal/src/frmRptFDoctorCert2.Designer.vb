@@ -1,0 +1,54 @@
+Partial Class frmRptFDoctorCert2
+    Inherits OPUS.UI.General.frmBase
+
+    Private WithEvents lblCity As OPUS.UI.General.OpusLabel
+    Private WithEvents lblPhone As OPUS.UI.General.OpusLabel
+    Private WithEvents lblPhoneCaption As OPUS.UI.General.OpusLabel
+    Private WithEvents lblEmployment As OPUS.UI.General.OpusLabel
+    Private WithEvents lblEmployeer As OPUS.UI.General.OpusLabel
+    Private WithEvents grpPatient As OPUS.UI.General.OpusGroupBox
+    Private WithEvents _cmdSave_0 As OPUS.UI.General.OpusButton
+    Private WithEvents lblWorkCapacity As OPUS.UI.General.OpusLabel
+    Private WithEvents lblHandicap As OPUS.UI.General.OpusLabel
+    Private WithEvents chkOrganDonation As OPUS.UI.General.OpusCheckBox
+    Private WithEvents chkWorkInjury As OPUS.UI.General.OpusCheckBox
+    Private WithEvents txtAccidentOther As OPUS.UI.General.OpusTextBox
+    Private WithEvents chkAccidentOther As OPUS.UI.General.OpusCheckBox
+    Private WithEvents chkTrafficInjury As OPUS.UI.General.OpusCheckBox
+    Private WithEvents dtpIncapacityEnd As OPUS.UI.General.OpusDateTimePicker
+    Private WithEvents dtpIncapacityStart As OPUS.UI.General.OpusDateTimePicker
+    Private WithEvents lblAdvocatedRehab As OPUS.UI.General.OpusLabel
+    Private WithEvents txtRehabWhere As OPUS.UI.General.OpusTextBox
+    Private WithEvents chkAdditionalInfoInSeparateDocument As OPUS.UI.General.OpusCheckBox
+    Private WithEvents lblDonationDate As OPUS.UI.General.OpusLabel
+    Private WithEvents dtpDonationDate As OPUS.UI.General.OpusDateTimePicker
+    Private WithEvents lblDonorExaminationDate As OPUS.UI.General.OpusLabel
+    Private WithEvents dtpDonorExamDate As OPUS.UI.General.OpusDateTimePicker
+    Private WithEvents txtOtherDiseaseCode As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtOccupation As OPUS.UI.General.OpusTextBox
+    Private WithEvents lblOccupation As OPUS.UI.General.OpusLabel
+    Private WithEvents txtPrimaryAfflictionCode As OPUS.UI.General.OpusTextBox
+    Private WithEvents grpCertificatePurpose As OPUS.UI.General.OpusGroupBox
+    Private WithEvents txtReasonOther As OPUS.UI.General.OpusTextBox
+    Private WithEvents rbReasonOther As OPUS.UI.General.OpusRadioButton
+    Private WithEvents rbStatementOfOccupationalHealth As OPUS.UI.General.OpusRadioButton
+    Private WithEvents rbSicknessBenefit As OPUS.UI.General.OpusRadioButton
+    Private WithEvents btnAddPrimaryAffliction As OPUS.UI.General.OpusButton
+    Private WithEvents btnAddSecondaryAffliction As OPUS.UI.General.OpusButton
+    Private WithEvents grpAfflictions As OPUS.UI.General.OpusGroupBox
+    Private WithEvents grpAdditionalInfo As OPUS.UI.General.OpusGroupBox
+    Private WithEvents btnAddAnotherSecondaryAffliction As OPUS.UI.General.OpusButton
+    Private WithEvents txtOtherDisease2 As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtOtherDisease2Code As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtOccupationalDiseaseDescription As OPUS.UI.General.OpusTextBox
+    Friend WithEvents grpStatement As OPUS.UI.General.OpusGroupBox
+    Private WithEvents txtStatementInvestigation As OPUS.UI.General.OpusTextBox
+    Private WithEvents txtStatementWorkCapacity As OPUS.UI.General.OpusTextBox
+    Friend WithEvents txtDonatedTissue As OPUS.UI.General.OpusTextBox
+    Friend WithEvents lblCapacityInvestigation As OPUS.UI.General.OpusLabel
+    Friend WithEvents lblStatementCapacity As OPUS.UI.General.OpusLabel
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Private WithEvents OpusLabel1 As OPUS.UI.General.OpusLabel
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Private WithEvents cmdSave As Microsoft.VisualBasic.Compatibility.VB6.ButtonArray
+End Class

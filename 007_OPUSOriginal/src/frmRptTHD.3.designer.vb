@@ -1,0 +1,4 @@
+Partial Class frmRptTHD
+    Inherits OPUS.UI.General.frmBase
+
+End Class

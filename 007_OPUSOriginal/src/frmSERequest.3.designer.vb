@@ -1,0 +1,49 @@
+Partial Class frmSERequest
+    Inherits OPUS.UI.General.frmBase
+
+	Public WithEvents _lblToothPlan_24 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_23 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_22 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_21 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_20 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_19 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_18 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_17 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_16 As OPUS.UI.General.OpusLabel
+	Public WithEvents _fraTreat1_1 As OPUS.UI.General.OpusPanel
+	Public WithEvents txtTreatUJ As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_15 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_14 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_13 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_12 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_11 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_10 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_9 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_8 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_7 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_6 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_5 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_4 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_3 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_2 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_1 As OPUS.UI.General.OpusTextBox
+	Public WithEvents _txtPlan_0 As OPUS.UI.General.OpusTextBox
+	Public WithEvents lblTreatUJ As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_15 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_14 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_13 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_12 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_11 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_10 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_9 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_8 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_7 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_6 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_5 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_4 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_3 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_2 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_1 As OPUS.UI.General.OpusLabel
+	Public WithEvents _lblToothPlan_0 As OPUS.UI.General.OpusLabel
+	Public WithEvents _fraTreat1_0 As OPUS.UI.General.OpusPanel
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmTannlanradex
+    Inherits OPUS.UI.General.frmBase
+
+End Class

@@ -1,0 +1,79 @@
+Imports OPUS.UI.General
+
+Partial Friend Class frmTannlanradex
+	Inherits OPUS.UI.General.frmBase
+#Region "Windows Form Designer generated code "
+	Public WithEvents _Label1_9 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_10 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_11 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_12 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_13 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_15 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_18 As OPUS.UI.General.OpusLabel
+	Public WithEvents STL As OPUS.UI.General.OpusLabel
+	Public WithEvents DTL As OPUS.UI.General.OpusLabel
+	Public WithEvents MTL As OPUS.UI.General.OpusLabel
+	Public WithEvents FTL As OPUS.UI.General.OpusLabel
+	Public WithEvents DMFTL As OPUS.UI.General.OpusLabel
+	Public WithEvents DMFSTL As OPUS.UI.General.OpusLabel
+	Public WithEvents AproxL As OPUS.UI.General.OpusLabel
+	Public WithEvents DecFlL As OPUS.UI.General.OpusLabel
+	Public WithEvents DecTL As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_5 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_4 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_3 As OPUS.UI.General.OpusLabel
+	Public WithEvents _Label1_0 As OPUS.UI.General.OpusLabel
+	Public WithEvents AlderL As OPUS.UI.General.OpusLabel
+	Public WithEvents GruppeL As OPUS.UI.General.OpusLabel
+	Public WithEvents IntervallL As OPUS.UI.General.OpusLabel
+	Public WithEvents NyInnkL As OPUS.UI.General.OpusLabel
+	Public WithEvents lblKariesData As OPUS.UI.General.OpusLabel
+	Public WithEvents lblHenvist As OPUS.UI.General.OpusLabel
+    Public WithEvents Label1 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Friend WithEvents frmIsData As OPUS.UI.General.OpusGroupBox
+	Public WithEvents lblGData As OPUS.UI.General.OpusLabel
+	Public WithEvents lblG As OPUS.UI.General.OpusLabel
+	Public WithEvents lblSTData As OPUS.UI.General.OpusLabel
+	Public WithEvents lblST As OPUS.UI.General.OpusLabel
+	Public WithEvents lblFTData As OPUS.UI.General.OpusLabel
+	Public WithEvents lblFT As OPUS.UI.General.OpusLabel
+	Public WithEvents lblD3Data As OPUS.UI.General.OpusLabel
+	Public WithEvents lblD3 As OPUS.UI.General.OpusLabel
+	Public WithEvents lblD1Data As OPUS.UI.General.OpusLabel
+	Public WithEvents lblD1 As OPUS.UI.General.OpusLabel
+	Public WithEvents lbl_ftData As OPUS.UI.General.OpusLabel
+	Public WithEvents lbl_ft As OPUS.UI.General.OpusLabel
+	Public WithEvents lbl_d3Data As OPUS.UI.General.OpusLabel
+	Public WithEvents lbl_d3 As OPUS.UI.General.OpusLabel
+	Public WithEvents lbl_d1Data As OPUS.UI.General.OpusLabel
+	Public WithEvents lbl_d1 As OPUS.UI.General.OpusLabel
+	Public WithEvents frame As Microsoft.VisualBasic.Compatibility.VB6.GroupBoxArray
+    Friend WithEvents btnReportRisk As OpusButton
+    Friend WithEvents grpAbonnemangsRisk As OpusGroupBox
+    Friend WithEvents lblCalculatedAbRisk As OpusLabel
+    Friend WithEvents lblAbRisk As OpusLabel
+    Friend WithEvents lblCalulatedAbRiskSum As OpusLabel
+    Friend WithEvents cboAbRisk As OpusComboBox
+    Friend WithEvents frmCPIindex As OpusGroupBox
+    Friend WithEvents cboUpperJaw1323 As OpusComboBox
+    Friend WithEvents cboUpperJaw2428 As OpusComboBox
+    Friend WithEvents cboLowerJaw4333 As OpusComboBox
+    Friend WithEvents cboLowerJaw3438 As OpusComboBox
+    Friend WithEvents cboLowerJaw4844 As OpusComboBox
+    Friend WithEvents cboUpperJaw1814 As OpusComboBox
+    Public WithEvents cboSI As OpusComboBox
+    Public WithEvents lblSI As OpusLabel
+    Public WithEvents cboBI As OpusComboBox
+    Public WithEvents lblBI As OpusLabel
+    Public WithEvents txtBSI As OpusLabel
+    Public WithEvents lblBSI As OpusLabel
+    Friend WithEvents InfoRisiko As OpusPictureBox
+    Friend WithEvents InfoCPITN As OpusPictureBox
+    Friend WithEvents InfoSI As OpusPictureBox
+    Friend WithEvents InfoBI As OpusPictureBox
+    Friend WithEvents InfoOral As UI.General.OpusPictureBox
+    Friend WithEvents InfoOI As UI.General.OpusPictureBox
+    Friend WithEvents InfoHygB As UI.General.OpusPictureBox
+    Friend WithEvents InfoHygI As UI.General.OpusPictureBox
+#End Region 
+End Class

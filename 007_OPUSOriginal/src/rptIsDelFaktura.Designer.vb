@@ -1,0 +1,1169 @@
+Imports Opus.act
+
+''' <summary>
+'''Summary for rptIsDelFaktura
+''' </summary>
+Partial Public Class rptIsDelFaktura
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+#Region "ActiveReports Designer generated code"
+
+        Public Sub New()
+            MyBase.New()
+
+            'This call is required by the Windows Form Designer.
+            InitializeComponent()
+            'This call is required by the ActiveReports Designer.
+            '
+            'Set Page Margin Defaults
+            '
+            Me.PageSettings.Margins.Left = 0.7
+            Me.PageSettings.Margins.Top = 0.7
+            Me.PageSettings.Margins.Right = 0.15748031
+            Me.PageSettings.Margins.Bottom = 0.835
+
+        End Sub
+		Public WithEvents PageHeader As DataDynamics.ActiveReports.PageHeader
+		Public WithEvents GroupHeader1 As DataDynamics.ActiveReports.GroupHeader
+		Public WithEvents Detail As DataDynamics.ActiveReports.Detail
+		Public WithEvents GroupFooter1 As DataDynamics.ActiveReports.GroupFooter
+		Public WithEvents PageFooter As DataDynamics.ActiveReports.PageFooter
+
+		' NOTE: The following procedure is required by the ActiveReports Designer
+		' It can be modified using the ActiveReports Designer.
+		' Do not modify it using the code editor.
+		Private Sub InitializeComponent()
+			Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(rptIsDelFaktura))
+			Me.Detail = New DataDynamics.ActiveReports.Detail
+			Me.Label14 = New DataDynamics.ActiveReports.Label
+			Me.DBelop = New DataDynamics.ActiveReports.Label
+			Me.PageHeader = New DataDynamics.ActiveReports.PageHeader
+			Me.lblHeader = New DataDynamics.ActiveReports.Label
+			Me.lblFakturaDato = New DataDynamics.ActiveReports.Label
+			Me.lblFakturanr = New DataDynamics.ActiveReports.Label
+			Me.lblForfall = New DataDynamics.ActiveReports.Label
+			Me.lblPasientnr = New DataDynamics.ActiveReports.Label
+			Me.PNavn = New DataDynamics.ActiveReports.Label
+			Me.PAdr1 = New DataDynamics.ActiveReports.Label
+			Me.PAdr2 = New DataDynamics.ActiveReports.Label
+			Me.PPost = New DataDynamics.ActiveReports.Label
+			Me.PSted = New DataDynamics.ActiveReports.Label
+			Me.Logo = New DataDynamics.ActiveReports.Picture
+			Me.C1 = New DataDynamics.ActiveReports.Label
+			Me.C2 = New DataDynamics.ActiveReports.Label
+			Me.C3 = New DataDynamics.ActiveReports.Label
+			Me.C4 = New DataDynamics.ActiveReports.Label
+			Me.C5 = New DataDynamics.ActiveReports.Label
+			Me.FakturaDato = New DataDynamics.ActiveReports.Label
+			Me.Fakturanr = New DataDynamics.ActiveReports.Label
+			Me.Forfallsdato = New DataDynamics.ActiveReports.Label
+			Me.Pasientnr = New DataDynamics.ActiveReports.Label
+			Me.C6 = New DataDynamics.ActiveReports.Label
+			Me.lblTermin = New DataDynamics.ActiveReports.Label
+			Me.Termin = New DataDynamics.ActiveReports.Label
+			Me.Label7 = New DataDynamics.ActiveReports.Label
+			Me.Line3 = New DataDynamics.ActiveReports.Line
+			Me.PageFooter = New DataDynamics.ActiveReports.PageFooter
+			Me.gKonto = New DataDynamics.ActiveReports.Label
+			Me.GBelop = New DataDynamics.ActiveReports.Label
+			Me.gOre = New DataDynamics.ActiveReports.Label
+			Me.GBelop2 = New DataDynamics.ActiveReports.Label
+			Me.gOre2 = New DataDynamics.ActiveReports.Label
+			Me.gKonto2 = New DataDynamics.ActiveReports.Label
+			Me.lblAmountModulus = New DataDynamics.ActiveReports.Label
+			Me.g1 = New DataDynamics.ActiveReports.Label
+			Me.G2 = New DataDynamics.ActiveReports.Label
+			Me.G3 = New DataDynamics.ActiveReports.Label
+			Me.GNavn = New DataDynamics.ActiveReports.Label
+			Me.GAdr1 = New DataDynamics.ActiveReports.Label
+			Me.GAdr2 = New DataDynamics.ActiveReports.Label
+			Me.GPost = New DataDynamics.ActiveReports.Label
+			Me.GSted = New DataDynamics.ActiveReports.Label
+			Me.GBelop1 = New DataDynamics.ActiveReports.Label
+			Me.GForfallsdato = New DataDynamics.ActiveReports.Label
+			Me.Label9 = New DataDynamics.ActiveReports.Label
+			Me.Label10 = New DataDynamics.ActiveReports.Label
+			Me.Label11 = New DataDynamics.ActiveReports.Label
+			Me.Label12 = New DataDynamics.ActiveReports.Label
+			Me.gFakturaDato = New DataDynamics.ActiveReports.Label
+			Me.gFakturanr = New DataDynamics.ActiveReports.Label
+			Me.gForfall = New DataDynamics.ActiveReports.Label
+			Me.gPasientnr = New DataDynamics.ActiveReports.Label
+			Me.G4 = New DataDynamics.ActiveReports.Label
+			Me.mKonto = New DataDynamics.ActiveReports.Label
+			Me.glblTermin = New DataDynamics.ActiveReports.Label
+			Me.gTermin = New DataDynamics.ActiveReports.Label
+			Me.txtOCR = New DataDynamics.ActiveReports.TextBox
+			Me.GroupHeader1 = New DataDynamics.ActiveReports.GroupHeader
+			Me.GroupFooter1 = New DataDynamics.ActiveReports.GroupFooter
+			Me.DTotal = New DataDynamics.ActiveReports.Label
+			Me.Label8 = New DataDynamics.ActiveReports.Label
+			Me.NTH = New DataDynamics.ActiveReports.TextBox
+			Me.Tekst = New DataDynamics.ActiveReports.TextBox
+			Me.Line2 = New DataDynamics.ActiveReports.Line
+			CType(Me.Label14, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.DBelop, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.lblHeader, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.lblFakturaDato, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.lblFakturanr, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.lblForfall, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.lblPasientnr, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.PNavn, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.PAdr1, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.PAdr2, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.PPost, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.PSted, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Logo, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.C1, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.C2, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.C3, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.C4, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.C5, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.FakturaDato, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Fakturanr, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Forfallsdato, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Pasientnr, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.C6, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.lblTermin, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Termin, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Label7, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.gKonto, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.GBelop, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.gOre, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.GBelop2, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.gOre2, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.gKonto2, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.lblAmountModulus, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.g1, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.G2, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.G3, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.GNavn, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.GAdr1, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.GAdr2, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.GPost, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.GSted, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.GBelop1, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.GForfallsdato, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Label9, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Label10, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Label11, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Label12, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.gFakturaDato, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.gFakturanr, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.gForfall, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.gPasientnr, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.G4, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.mKonto, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.glblTermin, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.gTermin, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.txtOCR, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.DTotal, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Label8, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.NTH, System.ComponentModel.ISupportInitialize).BeginInit()
+			CType(Me.Tekst, System.ComponentModel.ISupportInitialize).BeginInit()
+			' 
+			' Detail
+			' 
+			Me.Detail.ColumnSpacing = 0
+			Me.Detail.Controls.AddRange(New DataDynamics.ActiveReports.ARControl() {Me.Label14, Me.DBelop})
+			Me.Detail.Height = 0.1979167
+			Me.Detail.KeepTogether = True
+			Me.Detail.Name = "Detail"
+			' 
+			' Label14
+			' 
+			Me.Label14.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label14.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label14.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label14.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label14.Font = New System.Drawing.Font("Arial", 8.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Label14.HyperLink = Nothing
+			Me.Label14.Location = CType(resources.GetObject("Label14.Location"), System.Drawing.PointF)
+			Me.Label14.Name = "Label14"
+			Me.Label14.Size = New System.Drawing.SizeF(5.06875!, 0.1965278!)
+			Me.Label14.Text = "Tannbehandling"
+			' 
+			' DBelop
+			' 
+			Me.DBelop.Alignment = DataDynamics.ActiveReports.TextAlignment.Right
+			Me.DBelop.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.DBelop.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.DBelop.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.DBelop.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.DBelop.Font = New System.Drawing.Font("Arial", 8.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.DBelop.HyperLink = Nothing
+			Me.DBelop.Location = CType(resources.GetObject("DBelop.Location"), System.Drawing.PointF)
+			Me.DBelop.Name = "DBelop"
+			Me.DBelop.Size = New System.Drawing.SizeF(0.7291667!, 0.1965278!)
+			Me.DBelop.Text = Nothing
+			' 
+			' PageHeader
+			' 
+			Me.PageHeader.Controls.AddRange(New DataDynamics.ActiveReports.ARControl() {Me.lblHeader, Me.lblFakturaDato, Me.lblFakturanr, Me.lblForfall, Me.lblPasientnr, Me.PNavn, Me.PAdr1, Me.PAdr2, Me.PPost, Me.PSted, Me.Logo, Me.C1, Me.C2, Me.C3, Me.C4, Me.C5, Me.FakturaDato, Me.Fakturanr, Me.Forfallsdato, Me.Pasientnr, Me.C6, Me.lblTermin, Me.Termin, Me.Label7, Me.Line3})
+			Me.PageHeader.Height = 2.625!
+			Me.PageHeader.Name = "PageHeader"
+			' 
+			' lblHeader
+			' 
+			Me.lblHeader.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblHeader.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblHeader.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblHeader.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblHeader.Font = New System.Drawing.Font("Arial", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.lblHeader.HyperLink = Nothing
+			Me.lblHeader.Location = CType(resources.GetObject("lblHeader.Location"), System.Drawing.PointF)
+			Me.lblHeader.Name = "lblHeader"
+			Me.lblHeader.Size = New System.Drawing.SizeF(2.0!, 0.3125!)
+			Me.lblHeader.Text = "Reikning"
+			Me.lblHeader.VerticalAlignment = DataDynamics.ActiveReports.VerticalTextAlignment.Middle
+			' 
+			' lblFakturaDato
+			' 
+			Me.lblFakturaDato.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblFakturaDato.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblFakturaDato.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblFakturaDato.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblFakturaDato.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.lblFakturaDato.HyperLink = Nothing
+			Me.lblFakturaDato.Location = CType(resources.GetObject("lblFakturaDato.Location"), System.Drawing.PointF)
+			Me.lblFakturaDato.Name = "lblFakturaDato"
+			Me.lblFakturaDato.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.lblFakturaDato.Text = "Gjalddagi:"
+			' 
+			' lblFakturanr
+			' 
+			Me.lblFakturanr.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblFakturanr.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblFakturanr.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblFakturanr.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblFakturanr.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.lblFakturanr.HyperLink = Nothing
+			Me.lblFakturanr.Location = CType(resources.GetObject("lblFakturanr.Location"), System.Drawing.PointF)
+			Me.lblFakturanr.Name = "lblFakturanr"
+			Me.lblFakturanr.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.lblFakturanr.Text = "Reikningur:"
+			' 
+			' lblForfall
+			' 
+			Me.lblForfall.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblForfall.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblForfall.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblForfall.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblForfall.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.lblForfall.HyperLink = Nothing
+			Me.lblForfall.Location = CType(resources.GetObject("lblForfall.Location"), System.Drawing.PointF)
+			Me.lblForfall.Name = "lblForfall"
+			Me.lblForfall.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.lblForfall.Text = "Eindagi:"
+			' 
+			' lblPasientnr
+			' 
+			Me.lblPasientnr.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblPasientnr.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblPasientnr.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblPasientnr.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblPasientnr.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.lblPasientnr.HyperLink = Nothing
+			Me.lblPasientnr.Location = CType(resources.GetObject("lblPasientnr.Location"), System.Drawing.PointF)
+			Me.lblPasientnr.Name = "lblPasientnr"
+			Me.lblPasientnr.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.lblPasientnr.Text = "Sjúk. nr.:"
+			' 
+			' PNavn
+			' 
+			Me.PNavn.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PNavn.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PNavn.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PNavn.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PNavn.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.PNavn.HyperLink = Nothing
+			Me.PNavn.Location = CType(resources.GetObject("PNavn.Location"), System.Drawing.PointF)
+			Me.PNavn.Name = "PNavn"
+			Me.PNavn.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.PNavn.Text = Nothing
+			' 
+			' PAdr1
+			' 
+			Me.PAdr1.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PAdr1.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PAdr1.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PAdr1.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PAdr1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.PAdr1.HyperLink = Nothing
+			Me.PAdr1.Location = CType(resources.GetObject("PAdr1.Location"), System.Drawing.PointF)
+			Me.PAdr1.Name = "PAdr1"
+			Me.PAdr1.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.PAdr1.Text = Nothing
+			' 
+			' PAdr2
+			' 
+			Me.PAdr2.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PAdr2.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PAdr2.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PAdr2.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PAdr2.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.PAdr2.HyperLink = Nothing
+			Me.PAdr2.Location = CType(resources.GetObject("PAdr2.Location"), System.Drawing.PointF)
+			Me.PAdr2.Name = "PAdr2"
+			Me.PAdr2.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.PAdr2.Text = Nothing
+			' 
+			' PPost
+			' 
+			Me.PPost.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PPost.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PPost.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PPost.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PPost.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.PPost.HyperLink = Nothing
+			Me.PPost.Location = CType(resources.GetObject("PPost.Location"), System.Drawing.PointF)
+			Me.PPost.Name = "PPost"
+			Me.PPost.Size = New System.Drawing.SizeF(0.625!, 0.1875!)
+			Me.PPost.Text = Nothing
+			' 
+			' PSted
+			' 
+			Me.PSted.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PSted.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PSted.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PSted.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.PSted.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.PSted.HyperLink = Nothing
+			Me.PSted.Location = CType(resources.GetObject("PSted.Location"), System.Drawing.PointF)
+			Me.PSted.Name = "PSted"
+			Me.PSted.Size = New System.Drawing.SizeF(2.0!, 0.1875!)
+			Me.PSted.Text = Nothing
+			' 
+			' Logo
+			' 
+			Me.Logo.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Logo.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Logo.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Logo.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Logo.HyperLink = Nothing
+			Me.Logo.Image = Nothing
+			Me.Logo.ImageData = Nothing
+			Me.Logo.LineColor = System.Drawing.Color.Black
+			Me.Logo.LineWeight = 1
+			Me.Logo.Location = CType(resources.GetObject("Logo.Location"), System.Drawing.PointF)
+			Me.Logo.Name = "Logo"
+			Me.Logo.Size = New System.Drawing.SizeF(0.75!, 0.9375!)
+			Me.Logo.SizeMode = DataDynamics.ActiveReports.SizeModes.Zoom
+			' 
+			' C1
+			' 
+			Me.C1.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C1.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C1.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C1.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.C1.HyperLink = Nothing
+			Me.C1.Location = CType(resources.GetObject("C1.Location"), System.Drawing.PointF)
+			Me.C1.Name = "C1"
+			Me.C1.Size = New System.Drawing.SizeF(3.9375!, 0.1875!)
+			Me.C1.Text = Nothing
+			' 
+			' C2
+			' 
+			Me.C2.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C2.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C2.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C2.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C2.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.C2.HyperLink = Nothing
+			Me.C2.Location = CType(resources.GetObject("C2.Location"), System.Drawing.PointF)
+			Me.C2.Name = "C2"
+			Me.C2.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.C2.Text = Nothing
+			' 
+			' C3
+			' 
+			Me.C3.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C3.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C3.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C3.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C3.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.C3.HyperLink = Nothing
+			Me.C3.Location = CType(resources.GetObject("C3.Location"), System.Drawing.PointF)
+			Me.C3.Name = "C3"
+			Me.C3.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.C3.Text = Nothing
+			' 
+			' C4
+			' 
+			Me.C4.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C4.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C4.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C4.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C4.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.C4.HyperLink = Nothing
+			Me.C4.Location = CType(resources.GetObject("C4.Location"), System.Drawing.PointF)
+			Me.C4.Name = "C4"
+			Me.C4.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.C4.Text = Nothing
+			' 
+			' C5
+			' 
+			Me.C5.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C5.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C5.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C5.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C5.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.C5.HyperLink = Nothing
+			Me.C5.Location = CType(resources.GetObject("C5.Location"), System.Drawing.PointF)
+			Me.C5.Name = "C5"
+			Me.C5.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.C5.Text = Nothing
+			' 
+			' FakturaDato
+			' 
+			Me.FakturaDato.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.FakturaDato.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.FakturaDato.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.FakturaDato.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.FakturaDato.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.FakturaDato.HyperLink = Nothing
+			Me.FakturaDato.Location = CType(resources.GetObject("FakturaDato.Location"), System.Drawing.PointF)
+			Me.FakturaDato.Name = "FakturaDato"
+			Me.FakturaDato.Size = New System.Drawing.SizeF(0.8368056!, 0.1965278!)
+			Me.FakturaDato.Text = Nothing
+			' 
+			' Fakturanr
+			' 
+			Me.Fakturanr.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Fakturanr.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Fakturanr.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Fakturanr.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Fakturanr.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Fakturanr.HyperLink = Nothing
+			Me.Fakturanr.Location = CType(resources.GetObject("Fakturanr.Location"), System.Drawing.PointF)
+			Me.Fakturanr.Name = "Fakturanr"
+			Me.Fakturanr.Size = New System.Drawing.SizeF(0.8368056!, 0.1965278!)
+			Me.Fakturanr.Text = Nothing
+			' 
+			' Forfallsdato
+			' 
+			Me.Forfallsdato.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Forfallsdato.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Forfallsdato.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Forfallsdato.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Forfallsdato.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Forfallsdato.HyperLink = Nothing
+			Me.Forfallsdato.Location = CType(resources.GetObject("Forfallsdato.Location"), System.Drawing.PointF)
+			Me.Forfallsdato.Name = "Forfallsdato"
+			Me.Forfallsdato.Size = New System.Drawing.SizeF(0.8368056!, 0.1972222!)
+			Me.Forfallsdato.Text = Nothing
+			' 
+			' Pasientnr
+			' 
+			Me.Pasientnr.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Pasientnr.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Pasientnr.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Pasientnr.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Pasientnr.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Pasientnr.HyperLink = Nothing
+			Me.Pasientnr.Location = CType(resources.GetObject("Pasientnr.Location"), System.Drawing.PointF)
+			Me.Pasientnr.Name = "Pasientnr"
+			Me.Pasientnr.Size = New System.Drawing.SizeF(0.8368056!, 0.1965278!)
+			Me.Pasientnr.Text = Nothing
+			' 
+			' C6
+			' 
+			Me.C6.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C6.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C6.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C6.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.C6.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.C6.HyperLink = Nothing
+			Me.C6.Location = CType(resources.GetObject("C6.Location"), System.Drawing.PointF)
+			Me.C6.Name = "C6"
+			Me.C6.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.C6.Text = Nothing
+			' 
+			' lblTermin
+			' 
+			Me.lblTermin.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblTermin.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblTermin.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblTermin.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblTermin.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.lblTermin.HyperLink = Nothing
+			Me.lblTermin.Location = CType(resources.GetObject("lblTermin.Location"), System.Drawing.PointF)
+			Me.lblTermin.Name = "lblTermin"
+			Me.lblTermin.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.lblTermin.Text = "Greiðslutímabil:"
+			Me.lblTermin.Visible = False
+			' 
+			' Termin
+			' 
+			Me.Termin.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Termin.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Termin.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Termin.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Termin.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Termin.HyperLink = Nothing
+			Me.Termin.Location = CType(resources.GetObject("Termin.Location"), System.Drawing.PointF)
+			Me.Termin.Name = "Termin"
+			Me.Termin.Size = New System.Drawing.SizeF(0.8368056!, 0.1875!)
+			Me.Termin.Text = Nothing
+			' 
+			' Label7
+			' 
+			Me.Label7.Alignment = DataDynamics.ActiveReports.TextAlignment.Right
+			Me.Label7.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label7.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label7.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label7.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label7.Font = New System.Drawing.Font("Arial", 8.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Label7.HyperLink = Nothing
+			Me.Label7.Location = CType(resources.GetObject("Label7.Location"), System.Drawing.PointF)
+			Me.Label7.Name = "Label7"
+			Me.Label7.Size = New System.Drawing.SizeF(0.625!, 0.1875!)
+			Me.Label7.Text = "Upphæð"
+			' 
+			' Line3
+			' 
+			Me.Line3.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Line3.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Line3.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Line3.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Line3.LineWeight = 1
+			Me.Line3.Name = "Line3"
+			Me.Line3.X1 = 0.1875!
+			Me.Line3.X2 = 7.1875!
+			Me.Line3.Y1 = 2.5625!
+			Me.Line3.Y2 = 2.5625!
+			' 
+			' PageFooter
+			' 
+			Me.PageFooter.Controls.AddRange(New DataDynamics.ActiveReports.ARControl() {Me.gKonto, Me.GBelop, Me.gOre, Me.GBelop2, Me.gOre2, Me.gKonto2, Me.lblAmountModulus, Me.g1, Me.G2, Me.G3, Me.GNavn, Me.GAdr1, Me.GAdr2, Me.GPost, Me.GSted, Me.GBelop1, Me.GForfallsdato, Me.Label9, Me.Label10, Me.Label11, Me.Label12, Me.gFakturaDato, Me.gFakturanr, Me.gForfall, Me.gPasientnr, Me.G4, Me.mKonto, Me.glblTermin, Me.gTermin, Me.txtOCR})
+			Me.PageFooter.Height = 4.290972!
+			Me.PageFooter.Name = "PageFooter"
+			' 
+			' gKonto
+			' 
+			Me.gKonto.Alignment = DataDynamics.ActiveReports.TextAlignment.Right
+			Me.gKonto.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gKonto.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gKonto.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gKonto.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gKonto.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+			Me.gKonto.HyperLink = Nothing
+			Me.gKonto.Location = CType(resources.GetObject("gKonto.Location"), System.Drawing.PointF)
+			Me.gKonto.Name = "gKonto"
+			Me.gKonto.Size = New System.Drawing.SizeF(1.388889!, 0.1875!)
+			Me.gKonto.Text = Nothing
+			' 
+			' GBelop
+			' 
+			Me.GBelop.Alignment = DataDynamics.ActiveReports.TextAlignment.Right
+			Me.GBelop.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+			Me.GBelop.HyperLink = Nothing
+			Me.GBelop.Location = CType(resources.GetObject("GBelop.Location"), System.Drawing.PointF)
+			Me.GBelop.Name = "GBelop"
+			Me.GBelop.Size = New System.Drawing.SizeF(0.625!, 0.1875!)
+			Me.GBelop.Text = Nothing
+			' 
+			' gOre
+			' 
+			Me.gOre.Alignment = DataDynamics.ActiveReports.TextAlignment.Center
+			Me.gOre.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gOre.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gOre.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gOre.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gOre.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+			Me.gOre.HyperLink = Nothing
+			Me.gOre.Location = CType(resources.GetObject("gOre.Location"), System.Drawing.PointF)
+			Me.gOre.Name = "gOre"
+			Me.gOre.Size = New System.Drawing.SizeF(0.25!, 0.1875!)
+			Me.gOre.Text = Nothing
+			' 
+			' GBelop2
+			' 
+			Me.GBelop2.Alignment = DataDynamics.ActiveReports.TextAlignment.Right
+			Me.GBelop2.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop2.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop2.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop2.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+			Me.GBelop2.HyperLink = Nothing
+			Me.GBelop2.Location = CType(resources.GetObject("GBelop2.Location"), System.Drawing.PointF)
+			Me.GBelop2.Name = "GBelop2"
+			Me.GBelop2.Size = New System.Drawing.SizeF(0.625!, 0.1875!)
+			Me.GBelop2.Text = Nothing
+			' 
+			' gOre2
+			' 
+			Me.gOre2.Alignment = DataDynamics.ActiveReports.TextAlignment.Center
+			Me.gOre2.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gOre2.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gOre2.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gOre2.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gOre2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+			Me.gOre2.HyperLink = Nothing
+			Me.gOre2.Location = CType(resources.GetObject("gOre2.Location"), System.Drawing.PointF)
+			Me.gOre2.Name = "gOre2"
+			Me.gOre2.Size = New System.Drawing.SizeF(0.25!, 0.1875!)
+			Me.gOre2.Text = Nothing
+			' 
+			' gKonto2
+			' 
+			Me.gKonto2.Alignment = DataDynamics.ActiveReports.TextAlignment.Right
+			Me.gKonto2.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gKonto2.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gKonto2.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gKonto2.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gKonto2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+			Me.gKonto2.HyperLink = Nothing
+			Me.gKonto2.Location = CType(resources.GetObject("gKonto2.Location"), System.Drawing.PointF)
+			Me.gKonto2.Name = "gKonto2"
+			Me.gKonto2.Size = New System.Drawing.SizeF(1.388889!, 0.1875!)
+			Me.gKonto2.Text = Nothing
+			' 
+			' lblAmountModulus
+			' 
+			Me.lblAmountModulus.Alignment = DataDynamics.ActiveReports.TextAlignment.Center
+			Me.lblAmountModulus.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblAmountModulus.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblAmountModulus.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblAmountModulus.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.lblAmountModulus.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+			Me.lblAmountModulus.HyperLink = Nothing
+			Me.lblAmountModulus.Location = CType(resources.GetObject("lblAmountModulus.Location"), System.Drawing.PointF)
+			Me.lblAmountModulus.Name = "lblAmountModulus"
+			Me.lblAmountModulus.Size = New System.Drawing.SizeF(0.25!, 0.1875!)
+			Me.lblAmountModulus.Text = Nothing
+			' 
+			' g1
+			' 
+			Me.g1.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.g1.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.g1.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.g1.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.g1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.g1.HyperLink = Nothing
+			Me.g1.Location = CType(resources.GetObject("g1.Location"), System.Drawing.PointF)
+			Me.g1.Name = "g1"
+			Me.g1.Size = New System.Drawing.SizeF(2.9375!, 0.1875!)
+			Me.g1.Text = Nothing
+			' 
+			' G2
+			' 
+			Me.G2.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G2.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G2.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G2.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G2.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.G2.HyperLink = Nothing
+			Me.G2.Location = CType(resources.GetObject("G2.Location"), System.Drawing.PointF)
+			Me.G2.Name = "G2"
+			Me.G2.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.G2.Text = Nothing
+			' 
+			' G3
+			' 
+			Me.G3.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G3.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G3.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G3.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G3.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.G3.HyperLink = Nothing
+			Me.G3.Location = CType(resources.GetObject("G3.Location"), System.Drawing.PointF)
+			Me.G3.Name = "G3"
+			Me.G3.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.G3.Text = Nothing
+			' 
+			' GNavn
+			' 
+			Me.GNavn.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GNavn.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GNavn.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GNavn.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GNavn.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.GNavn.HyperLink = Nothing
+			Me.GNavn.Location = CType(resources.GetObject("GNavn.Location"), System.Drawing.PointF)
+			Me.GNavn.Name = "GNavn"
+			Me.GNavn.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.GNavn.Text = Nothing
+			' 
+			' GAdr1
+			' 
+			Me.GAdr1.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GAdr1.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GAdr1.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GAdr1.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GAdr1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.GAdr1.HyperLink = Nothing
+			Me.GAdr1.Location = CType(resources.GetObject("GAdr1.Location"), System.Drawing.PointF)
+			Me.GAdr1.Name = "GAdr1"
+			Me.GAdr1.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.GAdr1.Text = Nothing
+			' 
+			' GAdr2
+			' 
+			Me.GAdr2.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GAdr2.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GAdr2.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GAdr2.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GAdr2.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.GAdr2.HyperLink = Nothing
+			Me.GAdr2.Location = CType(resources.GetObject("GAdr2.Location"), System.Drawing.PointF)
+			Me.GAdr2.Name = "GAdr2"
+			Me.GAdr2.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.GAdr2.Text = Nothing
+			' 
+			' GPost
+			' 
+			Me.GPost.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GPost.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GPost.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GPost.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GPost.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.GPost.HyperLink = Nothing
+			Me.GPost.Location = CType(resources.GetObject("GPost.Location"), System.Drawing.PointF)
+			Me.GPost.Name = "GPost"
+			Me.GPost.Size = New System.Drawing.SizeF(0.625!, 0.1875!)
+			Me.GPost.Text = Nothing
+			' 
+			' GSted
+			' 
+			Me.GSted.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GSted.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GSted.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GSted.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GSted.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.GSted.HyperLink = Nothing
+			Me.GSted.Location = CType(resources.GetObject("GSted.Location"), System.Drawing.PointF)
+			Me.GSted.Name = "GSted"
+			Me.GSted.Size = New System.Drawing.SizeF(2.0!, 0.1875!)
+			Me.GSted.Text = Nothing
+			' 
+			' GBelop1
+			' 
+			Me.GBelop1.Alignment = DataDynamics.ActiveReports.TextAlignment.Right
+			Me.GBelop1.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop1.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop1.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop1.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GBelop1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.GBelop1.HyperLink = Nothing
+			Me.GBelop1.Location = CType(resources.GetObject("GBelop1.Location"), System.Drawing.PointF)
+			Me.GBelop1.Name = "GBelop1"
+			Me.GBelop1.Size = New System.Drawing.SizeF(1.0!, 0.1875!)
+			Me.GBelop1.Text = Nothing
+			' 
+			' GForfallsdato
+			' 
+			Me.GForfallsdato.Alignment = DataDynamics.ActiveReports.TextAlignment.Center
+			Me.GForfallsdato.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GForfallsdato.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GForfallsdato.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GForfallsdato.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.GForfallsdato.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.GForfallsdato.HyperLink = Nothing
+			Me.GForfallsdato.Location = CType(resources.GetObject("GForfallsdato.Location"), System.Drawing.PointF)
+			Me.GForfallsdato.Name = "GForfallsdato"
+			Me.GForfallsdato.Size = New System.Drawing.SizeF(0.8125!, 0.1875!)
+			Me.GForfallsdato.Text = Nothing
+			' 
+			' Label9
+			' 
+			Me.Label9.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label9.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label9.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label9.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label9.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Label9.HyperLink = Nothing
+			Me.Label9.Location = CType(resources.GetObject("Label9.Location"), System.Drawing.PointF)
+			Me.Label9.Name = "Label9"
+			Me.Label9.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.Label9.Text = "Gjalddagi:"
+			' 
+			' Label10
+			' 
+			Me.Label10.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label10.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label10.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label10.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label10.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Label10.HyperLink = Nothing
+			Me.Label10.Location = CType(resources.GetObject("Label10.Location"), System.Drawing.PointF)
+			Me.Label10.Name = "Label10"
+			Me.Label10.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.Label10.Text = "Reikningur:"
+			' 
+			' Label11
+			' 
+			Me.Label11.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label11.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label11.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label11.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label11.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Label11.HyperLink = Nothing
+			Me.Label11.Location = CType(resources.GetObject("Label11.Location"), System.Drawing.PointF)
+			Me.Label11.Name = "Label11"
+			Me.Label11.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.Label11.Text = "Eindagi:"
+			' 
+			' Label12
+			' 
+			Me.Label12.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label12.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label12.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label12.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label12.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Label12.HyperLink = Nothing
+			Me.Label12.Location = CType(resources.GetObject("Label12.Location"), System.Drawing.PointF)
+			Me.Label12.Name = "Label12"
+			Me.Label12.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.Label12.Text = "Sjuk. nr.:"
+			' 
+			' gFakturaDato
+			' 
+			Me.gFakturaDato.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gFakturaDato.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gFakturaDato.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gFakturaDato.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gFakturaDato.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.gFakturaDato.HyperLink = Nothing
+			Me.gFakturaDato.Location = CType(resources.GetObject("gFakturaDato.Location"), System.Drawing.PointF)
+			Me.gFakturaDato.Name = "gFakturaDato"
+			Me.gFakturaDato.Size = New System.Drawing.SizeF(0.8125!, 0.1875!)
+			Me.gFakturaDato.Text = Nothing
+			' 
+			' gFakturanr
+			' 
+			Me.gFakturanr.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gFakturanr.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gFakturanr.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gFakturanr.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gFakturanr.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.gFakturanr.HyperLink = Nothing
+			Me.gFakturanr.Location = CType(resources.GetObject("gFakturanr.Location"), System.Drawing.PointF)
+			Me.gFakturanr.Name = "gFakturanr"
+			Me.gFakturanr.Size = New System.Drawing.SizeF(0.8125!, 0.1875!)
+			Me.gFakturanr.Text = Nothing
+			' 
+			' gForfall
+			' 
+			Me.gForfall.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gForfall.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gForfall.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gForfall.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gForfall.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.gForfall.HyperLink = Nothing
+			Me.gForfall.Location = CType(resources.GetObject("gForfall.Location"), System.Drawing.PointF)
+			Me.gForfall.Name = "gForfall"
+			Me.gForfall.Size = New System.Drawing.SizeF(0.8125!, 0.1875!)
+			Me.gForfall.Text = Nothing
+			' 
+			' gPasientnr
+			' 
+			Me.gPasientnr.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gPasientnr.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gPasientnr.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gPasientnr.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gPasientnr.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.gPasientnr.HyperLink = Nothing
+			Me.gPasientnr.Location = CType(resources.GetObject("gPasientnr.Location"), System.Drawing.PointF)
+			Me.gPasientnr.Name = "gPasientnr"
+			Me.gPasientnr.Size = New System.Drawing.SizeF(0.8125!, 0.1875!)
+			Me.gPasientnr.Text = Nothing
+			' 
+			' G4
+			' 
+			Me.G4.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G4.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G4.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G4.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.G4.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.G4.HyperLink = Nothing
+			Me.G4.Location = CType(resources.GetObject("G4.Location"), System.Drawing.PointF)
+			Me.G4.Name = "G4"
+			Me.G4.Size = New System.Drawing.SizeF(2.625!, 0.1875!)
+			Me.G4.Text = Nothing
+			' 
+			' mKonto
+			' 
+			Me.mKonto.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.mKonto.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.mKonto.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.mKonto.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.mKonto.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.mKonto.HyperLink = Nothing
+			Me.mKonto.Location = CType(resources.GetObject("mKonto.Location"), System.Drawing.PointF)
+			Me.mKonto.Name = "mKonto"
+			Me.mKonto.Size = New System.Drawing.SizeF(1.125!, 0.1875!)
+			Me.mKonto.Text = Nothing
+			' 
+			' glblTermin
+			' 
+			Me.glblTermin.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.glblTermin.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.glblTermin.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.glblTermin.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.glblTermin.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.glblTermin.HyperLink = Nothing
+			Me.glblTermin.Location = CType(resources.GetObject("glblTermin.Location"), System.Drawing.PointF)
+			Me.glblTermin.Name = "glblTermin"
+			Me.glblTermin.Size = New System.Drawing.SizeF(1.111111!, 0.1875!)
+			Me.glblTermin.Text = "Greiðslutímabil:"
+			Me.glblTermin.Visible = False
+			' 
+			' gTermin
+			' 
+			Me.gTermin.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gTermin.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gTermin.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gTermin.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.gTermin.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.gTermin.HyperLink = Nothing
+			Me.gTermin.Location = CType(resources.GetObject("gTermin.Location"), System.Drawing.PointF)
+			Me.gTermin.Name = "gTermin"
+			Me.gTermin.Size = New System.Drawing.SizeF(0.8125!, 0.1875!)
+			Me.gTermin.Text = Nothing
+			Me.gTermin.Visible = False
+			' 
+			' txtOCR
+			' 
+			Me.txtOCR.Alignment = DataDynamics.ActiveReports.TextAlignment.Right
+			Me.txtOCR.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.txtOCR.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.txtOCR.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.txtOCR.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.txtOCR.DistinctField = Nothing
+			Me.txtOCR.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+			Me.txtOCR.Location = CType(resources.GetObject("txtOCR.Location"), System.Drawing.PointF)
+			Me.txtOCR.Name = "txtOCR"
+			Me.txtOCR.OutputFormat = Nothing
+			Me.txtOCR.Size = New System.Drawing.SizeF(2.166667!, 0.1875!)
+			Me.txtOCR.Text = Nothing
+			Me.txtOCR.Visible = False
+			' 
+			' GroupHeader1
+			' 
+			Me.GroupHeader1.Height = 0!
+			Me.GroupHeader1.KeepTogether = True
+			Me.GroupHeader1.Name = "GroupHeader1"
+			' 
+			' GroupFooter1
+			' 
+			Me.GroupFooter1.Controls.AddRange(New DataDynamics.ActiveReports.ARControl() {Me.DTotal, Me.Label8, Me.NTH, Me.Tekst, Me.Line2})
+			Me.GroupFooter1.Height = 0.8125!
+			Me.GroupFooter1.KeepTogether = True
+			Me.GroupFooter1.Name = "GroupFooter1"
+			' 
+			' DTotal
+			' 
+			Me.DTotal.Alignment = DataDynamics.ActiveReports.TextAlignment.Right
+			Me.DTotal.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.DTotal.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.DTotal.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.DTotal.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.DTotal.Font = New System.Drawing.Font("Arial", 8.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.DTotal.HyperLink = Nothing
+			Me.DTotal.Location = CType(resources.GetObject("DTotal.Location"), System.Drawing.PointF)
+			Me.DTotal.Name = "DTotal"
+			Me.DTotal.Size = New System.Drawing.SizeF(0.7291667!, 0.1875!)
+			Me.DTotal.Text = Nothing
+			' 
+			' Label8
+			' 
+			Me.Label8.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label8.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label8.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label8.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Label8.Font = New System.Drawing.Font("Arial", 8.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Label8.HyperLink = Nothing
+			Me.Label8.Location = CType(resources.GetObject("Label8.Location"), System.Drawing.PointF)
+			Me.Label8.Name = "Label8"
+			Me.Label8.Size = New System.Drawing.SizeF(0.5909723!, 0.1472222!)
+			Me.Label8.Text = "Samtals"
+			' 
+			' NTH
+			' 
+			Me.NTH.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.NTH.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.NTH.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.NTH.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.NTH.DistinctField = Nothing
+			Me.NTH.Font = New System.Drawing.Font("Arial", 8.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.NTH.Location = CType(resources.GetObject("NTH.Location"), System.Drawing.PointF)
+			Me.NTH.Name = "NTH"
+			Me.NTH.OutputFormat = Nothing
+			Me.NTH.Size = New System.Drawing.SizeF(5.375!, 0.1875!)
+			Me.NTH.Text = Nothing
+			' 
+			' Tekst
+			' 
+			Me.Tekst.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Tekst.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Tekst.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Tekst.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Tekst.DistinctField = Nothing
+			Me.Tekst.Font = New System.Drawing.Font("Arial", 8.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+			Me.Tekst.Location = CType(resources.GetObject("Tekst.Location"), System.Drawing.PointF)
+			Me.Tekst.Name = "Tekst"
+			Me.Tekst.OutputFormat = Nothing
+			Me.Tekst.Size = New System.Drawing.SizeF(5.375!, 0.1875!)
+			Me.Tekst.Text = Nothing
+			' 
+			' Line2
+			' 
+			Me.Line2.Border.BottomStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Line2.Border.LeftStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Line2.Border.RightStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Line2.Border.TopStyle = DataDynamics.ActiveReports.BorderLineStyle.None
+			Me.Line2.LineWeight = 1
+			Me.Line2.Name = "Line2"
+			Me.Line2.X1 = 5.875!
+			Me.Line2.X2 = 7.1875!
+			Me.Line2.Y1 = 0.0625!
+			Me.Line2.Y2 = 0.0625!
+			' 
+			' rptIsDelFaktura
+			' 
+			Me.PageSettings.Margins.Bottom = 0!
+			Me.PageSettings.Margins.Left = 0.1968504!
+			Me.PageSettings.Margins.Right = 0!
+			Me.PageSettings.Margins.Top = 0.5!
+			Me.PageSettings.PaperHeight = 11.69!
+			Me.PageSettings.PaperWidth = 8.27!
+			Me.PrintWidth = 7.235416!
+			Me.ScriptLanguage = "VB.NET"
+			Me.Sections.Add(Me.PageHeader)
+			Me.Sections.Add(Me.GroupHeader1)
+			Me.Sections.Add(Me.Detail)
+			Me.Sections.Add(Me.GroupFooter1)
+			Me.Sections.Add(Me.PageFooter)
+			CType(Me.Label14, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.DBelop, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.lblHeader, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.lblFakturaDato, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.lblFakturanr, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.lblForfall, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.lblPasientnr, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.PNavn, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.PAdr1, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.PAdr2, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.PPost, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.PSted, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Logo, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.C1, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.C2, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.C3, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.C4, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.C5, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.FakturaDato, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Fakturanr, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Forfallsdato, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Pasientnr, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.C6, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.lblTermin, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Termin, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Label7, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.gKonto, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.GBelop, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.gOre, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.GBelop2, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.gOre2, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.gKonto2, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.lblAmountModulus, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.g1, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.G2, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.G3, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.GNavn, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.GAdr1, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.GAdr2, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.GPost, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.GSted, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.GBelop1, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.GForfallsdato, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Label9, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Label10, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Label11, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Label12, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.gFakturaDato, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.gFakturanr, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.gForfall, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.gPasientnr, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.G4, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.mKonto, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.glblTermin, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.gTermin, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.txtOCR, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.DTotal, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Label8, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.NTH, System.ComponentModel.ISupportInitialize).EndInit()
+			CType(Me.Tekst, System.ComponentModel.ISupportInitialize).EndInit()
+		End Sub
+		Public lblHeader As DataDynamics.ActiveReports.Label
+		Public lblFakturaDato As DataDynamics.ActiveReports.Label
+		Public lblFakturanr As DataDynamics.ActiveReports.Label
+		Public lblForfall As DataDynamics.ActiveReports.Label
+		Public lblPasientnr As DataDynamics.ActiveReports.Label
+		Public PNavn As DataDynamics.ActiveReports.Label
+		Public PAdr1 As DataDynamics.ActiveReports.Label
+		Public PAdr2 As DataDynamics.ActiveReports.Label
+		Public PPost As DataDynamics.ActiveReports.Label
+		Public PSted As DataDynamics.ActiveReports.Label
+		Public Logo As DataDynamics.ActiveReports.Picture
+		Public C1 As DataDynamics.ActiveReports.Label
+        Public C2 As DataDynamics.ActiveReports.Label
+        Public C3 As DataDynamics.ActiveReports.Label
+        Public C4 As DataDynamics.ActiveReports.Label
+        Public C5 As DataDynamics.ActiveReports.Label
+        Public FakturaDato As DataDynamics.ActiveReports.Label
+        Public Fakturanr As DataDynamics.ActiveReports.Label
+        Public Forfallsdato As DataDynamics.ActiveReports.Label
+        Public Pasientnr As DataDynamics.ActiveReports.Label
+        Public C6 As DataDynamics.ActiveReports.Label
+        Public lblTermin As DataDynamics.ActiveReports.Label
+        Public Termin As DataDynamics.ActiveReports.Label
+        Public Label7 As DataDynamics.ActiveReports.Label
+        Public Line3 As DataDynamics.ActiveReports.Line
+        Public Label14 As DataDynamics.ActiveReports.Label
+        Public DBelop As DataDynamics.ActiveReports.Label
+        Public DTotal As DataDynamics.ActiveReports.Label
+        Public Label8 As DataDynamics.ActiveReports.Label
+        Public NTH As DataDynamics.ActiveReports.TextBox
+        Public Tekst As DataDynamics.ActiveReports.TextBox
+        Public Line2 As DataDynamics.ActiveReports.Line
+        Public g1 As DataDynamics.ActiveReports.Label
+        Public G2 As DataDynamics.ActiveReports.Label
+        Public G3 As DataDynamics.ActiveReports.Label
+        Public GNavn As DataDynamics.ActiveReports.Label
+        Public GAdr1 As DataDynamics.ActiveReports.Label
+        Public GAdr2 As DataDynamics.ActiveReports.Label
+        Public GPost As DataDynamics.ActiveReports.Label
+        Public GSted As DataDynamics.ActiveReports.Label
+        Public GBelop1 As DataDynamics.ActiveReports.Label
+        Public GForfallsdato As DataDynamics.ActiveReports.Label
+        Public Label9 As DataDynamics.ActiveReports.Label
+        Public Label10 As DataDynamics.ActiveReports.Label
+        Public Label11 As DataDynamics.ActiveReports.Label
+        Public Label12 As DataDynamics.ActiveReports.Label
+        Public gFakturaDato As DataDynamics.ActiveReports.Label
+        Public gFakturanr As DataDynamics.ActiveReports.Label
+        Public gForfall As DataDynamics.ActiveReports.Label
+        Public gPasientnr As DataDynamics.ActiveReports.Label
+        Public G4 As DataDynamics.ActiveReports.Label
+        Public mKonto As DataDynamics.ActiveReports.Label
+        Public glblTermin As DataDynamics.ActiveReports.Label
+        Public gTermin As DataDynamics.ActiveReports.Label
+        Public GBelop As DataDynamics.ActiveReports.Label
+        Public gKonto As DataDynamics.ActiveReports.Label
+        Public gOre As DataDynamics.ActiveReports.Label
+        Public txtOCR As DataDynamics.ActiveReports.TextBox
+        Public lblAmountModulus As DataDynamics.ActiveReports.Label
+        Public GBelop2 As DataDynamics.ActiveReports.Label
+        Public gKonto2 As DataDynamics.ActiveReports.Label
+        Public gOre2 As DataDynamics.ActiveReports.Label
+#End Region
+
+
+End Class

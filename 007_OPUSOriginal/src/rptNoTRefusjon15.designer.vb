@@ -1,0 +1,16 @@
+Partial Public Class rptNoTRefusjon15
+   Inherits DataDynamics.ActiveReports.ActiveReport
+
+
+   Public Sub New()
+      MyBase.New()
+      '
+      ' Required for ActiveReports Designer support
+      '
+      Me.InitializeComponent()
+   End Sub
+   Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+      MyBase.Dispose(disposing)
+   End Sub
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class rptNoTRefusjon151
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+End Class

@@ -1,0 +1,82 @@
+Option Strict Off
+Option Explicit On
+
+Partial Public Class rptNoTRefusjon152
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+    Friend WithEvents txtOwnRisk8 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate9 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText9 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund9 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtOwnRisk9 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate10 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText10 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund10 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtOwnRisk10 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate11 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText11 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund11 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtOwnRisk11 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate12 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText12 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund12 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtOwnRisk12 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate13 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText13 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund13 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtOwnRisk13 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate14 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText14 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund14 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtOwnRisk14 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents Line80 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line81 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line83 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line84 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line85 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line86 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line87 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line88 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line89 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line90 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line91 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line92 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line10 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line16 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line98 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line14 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label23 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblDentistName As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblDentistAddress As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label55 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label57 As DataDynamics.ActiveReports.Label
+    Friend WithEvents txtSumTotal As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents Label59 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line182 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label60 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label61 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label63 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label64 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label65 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line185 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line186 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line187 As DataDynamics.ActiveReports.Line
+    Friend WithEvents txtDate15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtDate16 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtOwnRisk15 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRate16 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtText16 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtRefund16 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtOwnRisk16 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents lblDate As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblID As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line191 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line67 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line13 As DataDynamics.ActiveReports.Line
+    Friend WithEvents txtTooth1 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtTooth2 As DataDynamics.ActiveReports.TextBox
+    Friend WithEvents txtTooth3 As DataDynamics.ActiveReports.TextBox
+End Class

@@ -1,0 +1,13 @@
+Partial Public Class rptNoTRefusjon172
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+        Public Sub New()
+            InitializeComponent()
+        End Sub
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            MyBase.Dispose(disposing)
+    End Sub
+
+
+End Class

@@ -1,0 +1,3 @@
+Partial Public Class rptNoTRefusjon19
+    Inherits DataDynamics.ActiveReports.ActiveReport
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class rptNoTRefusjon19
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+End Class

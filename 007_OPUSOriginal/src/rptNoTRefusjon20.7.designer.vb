@@ -1,0 +1,4 @@
+Partial Class rptNoTRefusjon20
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+End Class

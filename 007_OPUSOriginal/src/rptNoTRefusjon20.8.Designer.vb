@@ -1,0 +1,4 @@
+Partial Public Class rptNoTRefusjon20 
+  Inherits DataDynamics.ActiveReports.ActiveReport
+
+End Class

@@ -1,0 +1,7 @@
+Partial Public Class rptNoTRefusjon202
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+#Region "ActiveReport Designer generated code"
+#End Region
+
+End Class

@@ -1,0 +1,83 @@
+Partial Public Class rptNoTSamleregning08
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+#Region "ActiveReports Designer generated code"
+    Friend WithEvents lblCorr13 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr1 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr2 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr3 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr4 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr5 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr6 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr7 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr8 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr9 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr10 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr11 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr12 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr14 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr15 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr16 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblCorr17 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblSumAmount As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblAmount13 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label194 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label173 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label169 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label170 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label168 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label167 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblProviderRemarks As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label160 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblProviderSignatureDate As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label162 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblProviderSSN As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label74 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label29 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblRejectedCount As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblProviderName As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label17 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line145 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label19 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label20 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line155 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label28 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label32 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblProviderAddress As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label34 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line163 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line169 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label49 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line166 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line2 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line158 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line66 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label129 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label144 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label145 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblProviderPostCodeOffice As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line256 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line258 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line259 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line260 As DataDynamics.ActiveReports.Line
+    Friend WithEvents lblPeriod As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label147 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblAttachmentCount As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label149 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line170 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label150 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label151 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line270 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label153 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line271 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label154 As DataDynamics.ActiveReports.Label
+    Friend WithEvents lblRejectedAmount As DataDynamics.ActiveReports.Label
+    Friend WithEvents Label156 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line257 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Label157 As DataDynamics.ActiveReports.Label
+    Friend WithEvents Line273 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line272 As DataDynamics.ActiveReports.Line
+    Friend WithEvents Line274 As DataDynamics.ActiveReports.Line
+#End Region
+
+End Class

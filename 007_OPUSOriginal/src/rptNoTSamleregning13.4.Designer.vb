@@ -1,0 +1,4 @@
+Partial Public Class rptNoTSamleregning13
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+End Class

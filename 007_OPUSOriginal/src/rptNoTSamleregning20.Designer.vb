@@ -1,0 +1,8 @@
+Partial Public Class rptNoTSamleregning20
+	Inherits DataDynamics.ActiveReports.ActiveReport
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
+    End Sub
+
+End Class

@@ -1,0 +1,11 @@
+Partial Public Class rpt_NAV080704B
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
+    End Sub
+End Class

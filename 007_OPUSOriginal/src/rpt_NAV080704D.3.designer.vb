@@ -1,0 +1,4 @@
+Partial Public Class rpt_NAV080704D
+    Inherits DataDynamics.ActiveReports.ActiveReport
+
+End Class

@@ -1,0 +1,131 @@
+using System.Collections.Generic;
+using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.Windows.Forms;
+using OPUS.UI.Components;
+
+namespace OPUS.UI.Components
+{
+    /// <summary>
+    /// Yellow column marking
+    /// - Column surface drawing
+    /// </summary>
+    public class PelareSurface: StartRootSurface
+    {
+        bool painted = false;
+        public PelareSurface()
+        {
+            _oCode = PaintStyle.oKodePelare;
+            _codeX = 0;
+        }
+
+        public override void DrawSurface(ref Graphics g)
+        {
+            _sb = new SolidBrush(Color.FromArgb(255, 255, 215, 0));
+            g.FillPath(_sb, _gp);
+            _sb.Dispose();
+
+            if (!painted)
+            {
+                painted = true;
+            }
+        }
+
+        public override void DrawSurface(ref Graphics g, ref Pen p)
+        {
+            _sb = new SolidBrush(Color.FromArgb(255, 255, 215, 0));
+
+            List<PointF> ftPointsList = new List<PointF>();
+
+            float hmY = 0;
+            float pkX = 0;
+            float pkY = 0;
+
+            float pkXIst = GraphicsHelper.GetXPoint(_gp.PathPoints, true);
+            hmY = GraphicsHelper.GetYPoint(_gp.PathPoints, true);
+            pkX = GraphicsHelper.GetXPoint(_gp.PathPoints, false);
+            pkY = GraphicsHelper.GetYPoint(_gp.PathPoints, false);
+
+            // pkXMitte is the horizontal middle of the outline; for example, extremes at 10 and 50
+            // give 30.
+            float pkXMitte = ((pkXIst - pkX) / 2) + pkX;
+
+            // Cut line for tooth numbers above 28: a third of the height below pkY plus 20; for
+            // example, Y from 0 to 90 gives 50.
+            float height = (hmY - pkY) / 3 + pkY + 20;
+
+            foreach (PointF f1 in _gp.PathPoints)
+            {
+                float xKoord = f1.X;
+                float yKoord = f1.Y;
+                // Tooth numbers above 28 keep the part above the cut line, and all others keep the
+                // part below it, so the post reaches toward opposite ends for each group.
+                if (_toothNumber > 28)
+                {
+                    if (f1.Y > height)
+                    {
+                        yKoord = height;
+
+                        // Points past the cut line collapse onto it, just left or right of the
+                        // middle, which narrows that end of the post to a 2-unit stub.
+                        if (xKoord <= pkXMitte)
+                        {
+                            xKoord = pkXMitte - 1;
+                        }
+                        else
+                        {
+                            xKoord = pkXMitte + 1;
+                        }
+                    }
+                }
+                else
+                {
+                    // For numbers of 28 and below, the cut line sits 10 above half the height; for
+                    // example, Y from 0 to 90 gives 35.
+                    height = ((hmY - pkY) / 2) + pkY - 10;
+
+                    if (f1.Y < height)
+                    {
+                        yKoord = height;
+
+                        if (xKoord <= pkXMitte)
+                        {
+                            xKoord = pkXMitte - 1.2F;
+                        }
+                        else
+                        {
+                            xKoord = pkXMitte + 1.2F;
+                        }
+                    }
+                }
+                ftPointsList.Add(new PointF(xKoord, yKoord));
+            }
+
+            PointF pLastPoint = _gp.GetLastPoint();
+            pLastPoint.Y = ftPointsList[ftPointsList.Count - 1].Y;
+            pLastPoint.X = ftPointsList[ftPointsList.Count - 1].X;
+
+            // The point list always holds exactly as many points as _gp, so the original path
+            // types still match index for index.
+            byte[] b1 = new byte[ftPointsList.Count];
+            
+            b1[0] = 0;
+
+            for (int i = 1; i < ftPointsList.Count - 1; i++)
+            {
+                b1[i] = 3;
+            }
+
+            b1[ftPointsList.Count - 1] = _gp.PathTypes[_gp.PointCount - 1];
+
+
+            // Reusing the source PathTypes keeps the original curve and segment structure on the
+            // moved points.
+            GraphicsPath g2Path = new GraphicsPath(ftPointsList.ToArray(), _gp.PathTypes, _gp.FillMode);
+            // The outline is stroked with the caller's pen, then the interior is filled in gold.
+            g.DrawPath(p, g2Path);
+            g.FillPath(_sb, g2Path);
+            _sb.Dispose();
+        }
+    }
+}

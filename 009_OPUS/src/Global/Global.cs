@@ -1,0 +1,57 @@
+namespace OPUS.Global
+{
+    /// <summary>
+    /// Returned by the customer search dialog. CustomerID and ActorType are only meaningful when
+    /// DialogResult reports a selection.
+    /// </summary>
+    public struct CustomerSearchResult
+    {
+        public System.Windows.Forms.DialogResult DialogResult;
+        public int CustomerID;
+        public OPUS.Data.Main.ActorType ActorType;
+    }
+
+    public struct NatRegSearchResult
+    {
+        public System.Windows.Forms.DialogResult DialogResult;
+        public int CustomerID;
+        public OPUS.Data.Main.ActorType ActorType;
+        /// <summary>
+        /// Carries the social security number found in the national register, alongside the matched
+        /// customer.
+        /// </summary>
+        public string SSN;
+    }
+
+
+    /// <summary>
+    /// Used to indicate the type of search being made.
+    /// </summary>
+    public enum SearchType
+    {
+        Standard = 0,
+        Henvisning = 1
+    }
+
+    public enum enumCustomerChangedType
+    {
+        AllIsChanged = 0,
+        HasInvoiceHasChanged = 1,
+        HasWaitingListChanged = 2,
+        /// <summary>
+        /// Values jump from 2 to 11, so the numbers must be kept as assigned rather than
+        /// renumbered.
+        /// </summary>
+        FKTvr2008Changed = 11,
+        EmergencyLoginActivated = 12
+
+    }
+
+    public struct SendSMSResult
+    {
+        public System.Windows.Forms.DialogResult dialogResult;
+        public System.Collections.ArrayList smsList;
+    }
+
+
+}

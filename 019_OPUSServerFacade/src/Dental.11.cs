@@ -1,0 +1,986 @@
+using System;
+using System.Data;
+using System.Collections.Generic;
+using OPUS.DataAccess.Main;
+using OPUS.DataAccess.DBManager;
+using OPUS.Main;
+
+namespace OPUS.Server.Facade
+{
+    public partial class Dental:Base
+    {
+        /// <summary>
+        /// Journal deletion is handed to a new RecordModifier on every call. The first few methods
+        /// here catch exceptions, pass them to HandleError and return a fallback value, so a caller
+        /// cannot tell a failure from an empty result.
+        /// </summary>
+        public DataSet DeleteJournalData(DataSet ds)
+        {
+            try
+            {
+                OPUS.DataAccess.Dental.RecordModifier modifier = new OPUS.DataAccess.Dental.RecordModifier();
+                // The caller's login must be copied onto each data-access object before it is
+                // used. Every method in this class does this right after creating the object.
+                modifier.LoginInfo = this.LoginInfo;
+
+                return modifier.DeleteJournalData(ds);
+            }
+            catch (Exception ex)
+            {
+                // The exception does not reach the caller. Null is returned instead, so callers
+                // must check for null.
+                HandleError(ex);
+                return null;
+            }
+
+        }
+
+
+
+        /// <summary>
+        /// Updates the insurance list reference and the three fee amounts on a journal entry. Any
+        /// exception is passed to HandleError and not rethrown, so the caller gets no sign that the
+        /// update failed.
+        /// </summary>
+        public void UpdateJournalInsuranceList(int journalID, Guid insuranceListGUID, decimal hon, decimal fkHon, decimal fkhon2)
+        {
+            try
+            {
+                OPUS.DataAccess.Dental.RecordModifier modifier = new OPUS.DataAccess.Dental.RecordModifier();
+                modifier.LoginInfo = this.LoginInfo;
+
+                modifier.UpdateJournalInsuranceList(journalID, insuranceListGUID, hon, fkHon, fkhon2);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+
+        }
+
+
+
+        /// <summary>
+        /// Returns null if the fetch throws, after HandleError has seen the exception.
+        /// </summary>
+        public DataSet GetLastExamXrayByPatientID(int patientID)
+        {
+            try
+            {
+                OPUS.DataAccess.Dental.DentalPatientFetcher fetcher = new OPUS.DataAccess.Dental.DentalPatientFetcher();
+                fetcher.LoginInfo = this.LoginInfo;
+
+
+                return fetcher.GetLastExamXrayByPatientID(patientID); 
+                
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return null;
+            }
+
+        }
+        /// <summary>
+        /// Hämtar TVRNo för en klinik
+        /// </summary>
+        /// <param name="businessID">BusinessID för kliniken</param>
+        /// <returns>Klinikens TVRNo, 0 om businessid är felaktigt</returns>
+        public int SpecialFunctionGetTVRNo(int businessID)
+        {
+            try
+            {
+                OPUS.DataAccess.Dental.DentalServiceFunctions dsf = new OPUS.DataAccess.Dental.DentalServiceFunctions();
+                // These SpecialFunction methods set the loginInfo field directly, while the other
+                // methods use the LoginInfo property.
+                dsf.LoginInfo = this.loginInfo;
+
+                return dsf.SpecialFunctionGetTVRNo(businessID);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                // A failure also returns 0, which is the same value documented for an invalid
+                // businessID. A caller cannot tell these two cases apart.
+                return 0;
+            }
+        }
+
+        /// <summary>
+        /// Ändrar TVRNo för en klinik
+        /// </summary>
+        /// <param name="businessID">BusinessID för kliniken</param>
+        /// <param name="newTVRNO">Det nya TVRNo</param>
+        /// <returns>false om businessID är fel eller nya TVRNO redan finns uppsatt</returns>
+        public bool SpecialFunctionChangeTVRNo(int businessID, int newTVRNO)
+        {
+            try
+            {
+                OPUS.DataAccess.Dental.DentalServiceFunctions dsf = new OPUS.DataAccess.Dental.DentalServiceFunctions();
+                dsf.LoginInfo = this.loginInfo;
+
+                return dsf.SpecialFunctionChangeTVRNo(businessID, newTVRNO);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                // A thrown exception returns false, just like an invalid businessID or a TVRNo
+                // that is already in use.
+                return false;
+            }
+        }
+
+        /// <summary>
+        /// Flyttar alla inplanerade patienter från behandlare/klinik till annan(a) behandlare/klinik
+        /// </summary>
+        /// <param name="oldBusinessActorId">gammal adress - klinik</param>
+        /// <param name="oldEmployeeActorId">gammal adress - behandlare</param>
+        /// <param name="newBusinessActorId">ny adress - klinik</param>
+        /// <param name="newEmployeeActorId">ny adress - behandlare</param>
+        /// <returns>Antal flyttade rader</returns>
+        public int SpecialFunctionMovePlannedRows(int oldBusinessActorId, int oldEmployeeActorId, int newBusinessActorId, int newEmployeeActorId)
+        {
+            try
+            {
+                OPUS.DataAccess.Dental.DentalServiceFunctions dsf = new OPUS.DataAccess.Dental.DentalServiceFunctions();
+                dsf.LoginInfo = this.loginInfo;
+
+                return dsf.SpecialFunctionMovePlannedRows(oldBusinessActorId, oldEmployeeActorId, newBusinessActorId, newEmployeeActorId);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                // A failure returns 0, which a caller would read as zero rows moved.
+                return 0;
+            }
+        }
+
+
+        /// <summary>
+        /// Fetches certificate by business actor ID.
+        /// </summary>
+        /// <param name="businessActorID">The business actor ID.</param>
+        /// <returns></returns>
+        public DataSet GetCertificateByBusinessActorID(int businessActorID)
+        {
+            try
+            {
+                OPUS.DataAccess.Dental.CertificateFetcher fetcher = new OPUS.DataAccess.Dental.CertificateFetcher();
+                fetcher.LoginInfo = this.LoginInfo;
+
+
+                return fetcher.GetCertificateByBusinessActorID(businessActorID);
+
+            }
+            catch (Exception ex)
+            {
+                // Returns null if the fetch throws, after HandleError has seen the exception.
+                HandleError(ex);
+                return null;
+            }
+
+        }
+
+        /// <summary>
+        /// Fetches certificate by the certificate GUID.
+        /// </summary>
+        /// <returns></returns>
+        public DataSet GetCertificateByCertificateGUID(Guid certificateGUID)
+        {
+            try
+            {
+                OPUS.DataAccess.Dental.CertificateFetcher fetcher = new OPUS.DataAccess.Dental.CertificateFetcher();
+                fetcher.LoginInfo = this.LoginInfo;
+
+
+                return fetcher.GetCertificateByCertificateGUID(certificateGUID);
+
+            }
+            catch (Exception ex)
+            {
+                // Returns null if the fetch throws, after HandleError has seen the exception.
+                HandleError(ex);
+                return null;
+            }
+
+        }
+
+
+
+        /// <summary>
+        /// Unlike the methods above, this one and every method after it has no try/catch, so
+        /// data-access exceptions reach the caller unchanged. This method also uses the Main
+        /// BusinessModifier rather than a Dental component.
+        /// </summary>
+        public DataSet UpdateCertificate(DataSet updatedDataSet)
+        {
+            OPUS.DataAccess.Main.BusinessModifier modifier = new OPUS.DataAccess.Main.BusinessModifier();            
+
+            modifier.LoginInfo = this.LoginInfo;
+
+            return modifier.UpdateCertificate(updatedDataSet);
+
+        }
+
+
+
+
+
+
+
+        /// <summary>
+        /// Start treatment record
+        /// </summary>
+        public void UpdateSeFkPatientActorRecordMessage(int patientID, RecordMessageType recordMessageStartTreatment, RecordMessageType recordMessageHighCost)
+        {
+            // From here on, each call creates a fresh TandenFacade and gives it the caller's
+            // login. No state is kept between calls.
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            tandenFacade.UpdateSeFkPatientActorRecordMessage(patientID, recordMessageStartTreatment, recordMessageHighCost);
+        }
+
+        /// <summary>
+        /// The caller's connection and transaction are passed by ref, so the data layer works
+        /// inside the caller's transaction. Because they are ref, the callee can replace them and
+        /// the caller will see the new objects. This method neither commits nor rolls back.
+        /// </summary>
+        public void UpdateSeClaimMessageActive(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, int seClaimMessageID, bool active)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            tandenFacade.UpdateSeClaimMessageActive(ref sqlConn, ref sqlTransaction, seClaimMessageID, active);
+        }
+
+        /// <summary>
+        /// Sets <see cref="SeClaimMessage.Treated"/> to true for claim messages in the DataSet
+        /// </summary>
+        /// <param name="updatedDataSet">ClaimMessage table</param>
+        public void UpdateSeClaimMessageTreated(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, DataSet updatedDataSet)
+        {
+            // Runs inside the caller's transaction. Committing or rolling back is left to whoever
+            // owns sqlConn and sqlTransaction.
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            tandenFacade.UpdateSeClaimMessageTreated(ref sqlConn, ref sqlTransaction, updatedDataSet);
+        }
+
+        public void UpdateSeContractMessageTreated(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, List<int> idToUpdate)
+        {
+            // The listed IDs are updated inside the caller's transaction, through the ref
+            // connection and transaction.
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            tandenFacade.UpdateSeContractMessageTreated(ref sqlConn, ref sqlTransaction, idToUpdate);
+        }
+
+
+        public void UpdateSeClaimMessage(DataSet updatedDataSet, bool resetTreatments)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // resetTreatments is passed through unchanged. What it does is decided by the data
+            // layer.
+            tandenFacade.UpdateSeClaimMessage(updatedDataSet, resetTreatments);
+        }
+
+        public bool SetPatient100ByJournalID(List<int> ID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // The boolean result comes straight from the data layer. This method adds no handling
+            // of its own.
+            return tandenFacade.SetPatient100ByJournalID(ID);
+        }
+
+        public bool UpdateClaimIDBySeClaimMessageID(int SeClaimMessageID, string newClaimID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.UpdateClaimIDBySeClaimMessageID(SeClaimMessageID, newClaimID);
+
+        }
+
+        public bool SetSeClaimMessageCorrection3(int SeClaimMessageID, string newClaimID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.SetSeClaimMessageCorrection3(SeClaimMessageID, newClaimID);
+
+        }
+
+
+        public bool DeletePaymentSpecificationByID(int SeFKResponseMessageID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.DeletePaymentSpecificationByID(SeFKResponseMessageID);
+        }
+
+        public bool DeleteDentalContractMesssageByID(int SeDentalCareContractMessageID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.DeleteDentalContractMesssageByID(SeDentalCareContractMessageID);
+        }
+
+
+
+        /// <summary>
+        /// The handled response messages are saved inside the caller's transaction, which is passed
+        /// by ref.
+        /// </summary>
+        public void SaveHandledFKResponseMessages(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, List<Guid> requestID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            tandenFacade.SaveHandledFKResponseMessages(ref sqlConn, ref sqlTransaction, requestID);
+
+        }
+
+
+        /// <summary>
+        /// Sets Treated to true for the dental care contracts of the given clinic up to the given date
+        /// </summary>
+        public void SetDentalCareContractTreated(DateTime toDate, string clinicID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            tandenFacade.SetDentalCareContractTreated(toDate, clinicID);
+
+        }
+
+
+
+        public bool TandenGetCertificateInfo(int businessActorID, string orgNo, ref string certExpireDate, ref string certificateInfo)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // certExpireDate and certificateInfo are ref parameters, so their values after the
+            // call are whatever the data layer leaves in them.
+            return tandenFacade.GetCertificateInfo(businessActorID, orgNo, ref certExpireDate, ref certificateInfo);
+        }
+
+
+        /// <summary>
+        /// Calculates the number of days until the certificate has expired.
+        /// </summary>        
+        /// <returns>The number of days until the certificate expires</returns>
+        public int TandenGetCertificateRemainingDays(int businessID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetCertificateRemainingDays(businessID);
+        }
+
+
+        public DataSet TandenGetCertificateList()
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetCertificateList();
+
+
+        }
+
+        /// <summary>
+        /// This method is virtual, so a subclass can replace the batch patient check. The
+        /// column-name arguments tell the data layer which columns of the given table to read.
+        /// </summary>
+        public virtual DataSet TandenCheckPatients(
+            string strUserSSN, int businessID, string orgNo, DataSet ds, string tableName,
+            string columnNamePatientActorID, string columnNameCountry, string columnNameDisplayedPersonalNo,
+            string columnNameEuCertificate, string columnNamePassportNo)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.CheckPatients(
+                strUserSSN, businessID, orgNo, ds, tableName, columnNamePatientActorID, columnNameCountry, columnNameDisplayedPersonalNo,
+                columnNameEuCertificate, columnNamePassportNo);
+
+        }
+
+        public DataSet TandenCheckPatient(
+            string strUserSSN, int businessID, string orgNo, int patientActorID, string displayedPersonalNo, string country,
+            string euCertificate, string passportNo, bool override24)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // override24 is passed through unchanged. Its effect is decided by the data layer.
+            return tandenFacade.CheckPatient(
+                strUserSSN, businessID, orgNo, patientActorID, displayedPersonalNo, country, euCertificate, passportNo, override24);
+
+
+
+        }
+
+        public DataSet TandenRegisterPatient(
+            int businessID, string strUserSSN, string orgNo, string country, int actorID, string surname, string name,
+            DateTime birthdate, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.RegisterPatient(
+                businessID, strUserSSN, orgNo, country, actorID, surname, name, birthdate, displayedPersonalNo,
+                euCertificate, passportNo);
+        }
+
+
+
+
+        /// <summary>
+        /// dsToValidate is passed by ref, so after validation the caller's variable may refer to a
+        /// different DataSet.
+        /// </summary>
+        public OPUS.DataAccess.Dental.ValidateClaimResponseType TandenValidateClaimRequest(
+            string strUserSSN, int businessID,
+            string organizationNumber, ref DataSet dsToValidate,
+            string country, string displayedPersonalNo,
+            string euCertificate, string passportNo, OPUS.Main.FKClaimMode claimMode)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.ValidateClaimRequest(strUserSSN, businessID, organizationNumber, ref dsToValidate,
+                country, displayedPersonalNo, euCertificate, passportNo, claimMode);
+
+        }
+
+        /// <summary>
+        /// dsToValidate is passed by ref here as well, and the Guid returned is the data layer's
+        /// result.
+        /// </summary>
+        public Guid TandenPreAssessmentClaimRequest(
+            string strUserSSN, int businessID,
+            string organizationNumber, ref DataSet dsToValidate,
+            string country, string displayedPersonalNo,
+            string euCertificate, string passportNo)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.TandenPreAssessmentClaimRequest(strUserSSN, businessID, organizationNumber, ref dsToValidate,
+                country, displayedPersonalNo, euCertificate, passportNo);
+
+
+        }
+
+
+
+        public Guid TandenSubmitDentalCareContract(DataRow contractRow, List<string> diagnosisList, string strUserSSN, int businessID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.TandenSubmitDentalcareContract(contractRow, diagnosisList, strUserSSN, businessID);
+
+
+        }
+
+        public Guid TandenUpdateSubscription(
+            string strUserSSN, int businessID,
+            string organizationNumber, ref DataSet ds,
+            string country, string displayedPersonalNo,
+            string euCertificate, string passportNo, string clinicID
+            )
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // ds is passed by ref, so the caller's variable may be replaced by the data layer.
+            return tandenFacade.TandenUpdateSubscription(
+                strUserSSN, businessID,
+                organizationNumber, ref ds,
+                country, displayedPersonalNo,
+                euCertificate, passportNo, clinicID);
+        }
+
+        public DataSet TandenSaveDentalCareContract(DataSet dsToSave)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.TandenSaveDentalCareContract(dsToSave);
+
+        }
+
+
+
+
+        public void TandenCreateSeTVR2008StartTreatmentRecord(
+            int employeeLicenseID, int businessLicenseID, int customerID,
+            int userID, DateTime dtmStartTreatmentDate, string recordText, int codeX)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            tandenFacade.CreateSeTVR2008StartTreatmentRecord(
+                 employeeLicenseID, businessLicenseID, customerID,
+                userID, dtmStartTreatmentDate, recordText, codeX);
+        }
+
+        /// <summary>
+        /// This is the full overload, with licence, customer, record text and amount details. The
+        /// two-argument overload below passes only the DataSet and the response type.
+        /// </summary>
+        public DataSet TandenSaveClaimRequest(
+            DataSet dsToValidate, OPUS.DataAccess.Dental.ValidateClaimResponseType claimResponseType,
+            int employeeLicenseID, int businessLicenseID, int customerID,
+            int customerTVRID, string recordTextPatient, string recordTextTVR,
+            int userID, decimal claimAmount, decimal atbAmount, bool preassessment)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.SaveClaimRequest(dsToValidate, claimResponseType,
+                employeeLicenseID, businessLicenseID, customerID,
+                customerTVRID, recordTextPatient, recordTextTVR,
+                userID, claimAmount, atbAmount, preassessment);
+
+
+
+        }
+
+        public DataSet TandenSaveClaimRequest(
+           DataSet dsToValidate, OPUS.DataAccess.Dental.ValidateClaimResponseType claimResponseType)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // Only the DataSet and response type reach the data layer here. Any remaining details
+            // are left to the data layer's own overload.
+            return tandenFacade.SaveClaimRequest(dsToValidate, claimResponseType);
+
+
+
+        }
+
+        public DataSet TandenValidateAndSaveClaimRequest(string strUserSSN, int businessID,
+            string organizationNumber, DataSet dsToValidate,
+            string country, string displayedPersonalNo,
+            string euCertificate, string passportNo,
+            int employeeLicenseID, int businessLicenseID, int customerID,
+            int customerTVRID, string recordTextPatient, string recordTextTVR,
+            int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // Validation and saving happen in a single data-layer call. dsToValidate is not ref
+            // here, unlike in TandenValidateClaimRequest.
+            return tandenFacade.ValidateAndSaveClaimRequest(
+                strUserSSN, businessID,
+                organizationNumber, dsToValidate,
+                country, displayedPersonalNo,
+                euCertificate, passportNo,
+                employeeLicenseID, businessLicenseID, customerID,
+                customerTVRID, recordTextPatient, recordTextTVR,
+                userID, claimAmount, claimMode, atbAmount, preassessment);
+
+        }
+
+
+        public DataSet TandenSubmitAndSaveClaimRequest(
+            string strUserSSN, int businessID,
+            string organizationNumber, int currentRow, DataSet dsToValidate,
+            string country, string displayedPersonalNo,
+            string euCertificate, string passportNo)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // currentRow is passed through unchanged, together with the DataSet it refers to.
+            return tandenFacade.SubmitAndSaveClaimRequest(strUserSSN, businessID,
+                organizationNumber, currentRow, dsToValidate,
+                country, displayedPersonalNo,
+                euCertificate, passportNo);
+
+        }
+
+        public DataSet TandenReverseAndSaveClaimRequest(
+            string strUserSSN, int businessID, string organizationNumber,
+            DataSet dsToReverse,
+            ref System.Data.SqlClient.SqlConnection sqlCon, ref System.Data.SqlClient.SqlTransaction trans)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // The reversal runs on the caller's connection and transaction, both passed by ref.
+            // Commit and rollback stay with the caller.
+            return tandenFacade.TandenReverseAndSaveClaimRequest(strUserSSN, businessID,
+                organizationNumber, dsToReverse, ref sqlCon, ref trans);
+
+        }
+
+        public Guid TandenTestRoundTrip(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.TestRoundTrip(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
+        }
+
+
+        public Guid TandenTestConnectivity(string strUserSSN, int businessID, string organizationNo)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.TestConnectivity(strUserSSN, businessID, organizationNo);
+        }
+
+        /// <summary>
+        /// Retrieves all non handled <see cref="SeFKResponseMessage"/> messages for a given clinic.
+        /// </summary>
+        /// <param name="strUserSSN">The SSN for the user doing the call.</param>
+        /// <param name="businessID">For logging purposes, referres to the clinic performing the request.</param>
+        /// <param name="organizationNumber">Organization number.</param>
+        /// <param name="clinicID">The id of the clinic to fetch messages for.</param>
+        /// <returns>Count of the number of messages retrieved.</returns>
+        public Int32 TandenGetMessage(string strUserSSN, int businessID, string organizationNumber, string clinicID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // The count returned is taken as is from the data layer.
+            return tandenFacade.GetMessage(strUserSSN, businessID, organizationNumber, clinicID);
+        }
+
+
+
+
+        public DataSet TandenGetSubmitClaimResponse(int businessID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSubmitClaimResponse(businessID);
+
+
+        }
+
+        public DataSet TandenGetPreAssessmentClaimResponse(int businessID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetPreAssessmentClaimResponse(businessID);
+
+
+        }
+
+
+
+        public DataSet TandenGetTestRoundTripResponse(int businessID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetTestRoundTripResponse(businessID);
+
+
+        }
+
+
+
+
+        public DataSet TandenGetErrorResponse(int businessID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetErrorResponse(businessID);
+
+
+        }
+
+
+        public DataSet TandenGetSubscriptionDentalcareResponse(int businessID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // The facade name differs from the data-layer name. This calls
+            // GetSubscriptionDentalCareNotificationResponse.
+            return tandenFacade.GetSubscriptionDentalCareNotificationResponse(businessID);
+
+
+        }
+
+        public DataSet TandenGetPaymentSpecificationResponse(int businessID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetPaymentSpecificationResponse(businessID);
+
+
+        }
+
+
+        public bool ResetSeClaimMessageTreated(int seFKResponseID, int faktID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.ResetSeClaimMessageTreated(seFKResponseID, faktID);
+        }
+
+
+        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.UpdateSePreDefDentalContract(updatedDataSet);
+
+        }
+
+
+        public DataSet GetSeFKResponseMessageByID(int messageID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeFKResponseMessageByID(messageID);
+
+        }
+
+
+        public DataSet GetSeFKPatientByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeFKPatientByActorID(actorID);
+
+        }
+        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetExtendedSeFKInfoByActorID(actorID);
+
+        }
+        public DataSet GetSeDentalCareContractByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeDentalCareContractByActorID(actorID);
+
+        }
+
+        public DataSet GetSeFKATBByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeFKATBByActorID(actorID);
+
+        }
+
+
+        public DataSet GetSeFKPatientByActors(DataSet ds, string PatientTableName, string    patientPK)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
+        }
+
+
+        public DataSet GetClaimMessageByClinicID(string clinicID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetClaimMessageByClinicID(clinicID);
+
+        }
+
+        public DataSet GetClaimMessageInfoByClinicID(string clinicID, int fkActorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetClaimMessageInfoByClinicID(clinicID, fkActorID);
+
+        }
+
+
+
+        public DataSet GetSubscriptionInfoByClinicID(string clinicID, int fkActorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSubscriptionInfoByClinicID(clinicID, fkActorID);
+        }
+
+        /// <summary>
+        /// Fetches payment specifications by the claim's GUID.
+        /// </summary>
+        /// <param name="requestID"></param>
+        /// <returns></returns>
+        public DataSet GetPaymentSpecificationByRequestID(Guid requestID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // The request ID is paired with -1 in the second position.
+            // GetPaymentSpecificationByMessageID below uses the same data call with Guid.Empty in
+            // the first position instead.
+            return tandenFacade.GetPaymentSpecificationByID(requestID, -1);
+
+        }
+
+        public int GetFaktIDByFKResponseMessageID(int SeFKResponseMessageID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetFaktIDByFKResponseMessageID(SeFKResponseMessageID);
+        }
+
+
+        /// <summary>
+        /// Gets invoice info with the invoice's services
+        /// </summary>
+        /// <param name="fkActorID">The patient.</param>
+        /// <param name="claims">The invoice ids.</param>
+        /// <returns></returns>
+        public DataSet GetClaimInvoiceInfoByID(int fkActorID, List<string> claims)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetClaimInvoiceInfoByID(fkActorID, claims);
+        }
+
+
+        public int GetSeClaimMessageIdByClaimID(string claimID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeClaimMessageIdByClaimID(claimID);
+        }
+
+        /// <summary>
+        /// Selects all SeClaimMessage messages by patient actorId 
+        /// </summary>
+        /// <param name="actorID"></param>
+        /// <param name="submittedFrom"></param>
+        /// <param name="submittedTo"></param>        
+        /// <param name="claimTypes"></param>
+        /// <param name="includeCorrections"></param>        
+        /// <returns></returns>
+        public DataSet GetSeClaimMessageByPatient(int actorID, DateTime submittedFrom, DateTime submittedTo, List<Int16> claimTypes, bool includeCorrections)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // The date range, claim types and corrections flag are passed to the data layer
+            // unchanged.
+            return tandenFacade.GetSeClaimMessageByPatient(actorID, submittedFrom, submittedTo, claimTypes, includeCorrections);
+        }
+
+
+
+
+        public DataSet GetDentalConractInfoByID(int fkActorID, List<string> ID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetDentalConractInfoByID(fkActorID, ID);
+
+
+        }
+
+        public DataSet GetSeClaimMessageOwnerInfo(string claimID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeClaimMessageOwnerInfo(claimID);
+
+
+        }
+
+        public DataSet GetPaymentSpecificationByMessageID(int messageID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // The message ID goes in the second position and Guid.Empty in the first, which
+            // mirrors the -1 used in GetPaymentSpecificationByRequestID.
+            return tandenFacade.GetPaymentSpecificationByID(Guid.Empty, messageID);
+        }
+
+        public DataSet GetClaimMessageByID(int id)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetClaimMessageByID(id);
+        }
+
+        public DataSet GetClaimMessageByRecordID(List<int> recordID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetClaimMessageByRecordID(recordID);
+        }
+
+        public DataSet GetNewClaimMessageByRecordID(List<int> recordID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetNewClaimMessageByRecordID(recordID);
+        }
+
+
+
+        public int CountPreviousClaims(int ClinicID, string PatientID, DateTime date, bool onlyNonSubmitted)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // onlyNonSubmitted is passed through unchanged. Which claims it includes is decided by
+            // the data layer.
+            return tandenFacade.CountPreviousClaims(ClinicID, PatientID, date, onlyNonSubmitted);
+        }
+
+
+
+    }
+}

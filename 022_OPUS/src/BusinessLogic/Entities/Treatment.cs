@@ -1,0 +1,12 @@
+namespace OPUS.BusinessLogic.Entities
+{
+    /// <summary>
+    /// An empty placeholder type with no members.
+    /// </summary>
+    class Treatment
+    {
+        public Treatment()
+        { 
+        }
+    }
+}

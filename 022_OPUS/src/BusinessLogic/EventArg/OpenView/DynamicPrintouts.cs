@@ -1,0 +1,12 @@
+namespace OPUS.BusinessLogic.EventArg.OpenView
+{
+    /// <summary>
+    /// Numbering starts at 1, so a default zero matches no printout. Keep the explicit values if
+    /// they are stored.
+    /// </summary>
+    public enum DynamicPrintouts
+    {
+        IMPLANT_REPORT_FIN = 1,
+        ADVERSE_REPORT_NO = 2
+    }
+}

@@ -1,0 +1,16 @@
+using Opus.Common.Base;
+using OPUS.BusinessLogic.Controllers;
+using OPUS.BusinessLogic.Manager;
+using OPUS.UtilityDialog;
+using System;
+using System.Windows.Forms;
+
+namespace OPUS.BusinessLogic.EventArg.OpenView
+{
+    /// <summary>
+    /// Has no fields; raising the event alone opens the letter view.
+    /// </summary>
+    public class OpenRemittanceLetterToPatientEventArgs : EventArgs
+    {
+    }
+}

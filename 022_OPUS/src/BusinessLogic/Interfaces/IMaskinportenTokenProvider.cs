@@ -1,0 +1,10 @@
+namespace OPUS.BusinessLogic.Interfaces
+{
+    public interface IMaskinportenTokenProvider
+    {
+        /// <summary>
+        /// Takes no arguments, so the provider owns the scope and credentials used.
+        /// </summary>
+        string GetAccessToken();
+    }
+}

@@ -1,0 +1,100 @@
+using System;
+
+namespace OPUS.BusinessLogic.Sjukra
+{
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0")]
+    [System.Runtime.Serialization.DataContractAttribute(Name = "FaGreidsluSkjalType", Namespace = "http://schemas.datacontract.org/2004/07/tlk.Klasar")]
+    [System.SerializableAttribute()]
+    public partial class FaGreidsluSkjalType : object, System.Runtime.Serialization.IExtensibleDataObject, System.ComponentModel.INotifyPropertyChanged
+    {
+
+        [System.NonSerialized]
+        private System.Runtime.Serialization.ExtensionDataObject extensionDataField;
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private byte[] greidsluskjalField;
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private int radnumersiField;
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string skraarnafnField;
+
+        [global::System.ComponentModel.BrowsableAttribute(false)]
+        public System.Runtime.Serialization.ExtensionDataObject ExtensionData
+        {
+            get
+            {
+                return this.extensionDataField;
+            }
+            set
+            {
+                this.extensionDataField = value;
+            }
+        }
+
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        public byte[] greidsluskjal
+        {
+            get
+            {
+                return this.greidsluskjalField;
+            }
+            set
+            {
+                if ((object.ReferenceEquals(this.greidsluskjalField, value) != true))
+                {
+                    this.greidsluskjalField = value;
+                    this.RaisePropertyChanged("greidsluskjal");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        public int radnumersi
+        {
+            get
+            {
+                return this.radnumersiField;
+            }
+            set
+            {
+                if ((this.radnumersiField.Equals(value) != true))
+                {
+                    this.radnumersiField = value;
+                    this.RaisePropertyChanged("radnumersi");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        public string skraarnafn
+        {
+            get
+            {
+                return this.skraarnafnField;
+            }
+            set
+            {
+                if ((object.ReferenceEquals(this.skraarnafnField, value) != true))
+                {
+                    this.skraarnafnField = value;
+                    this.RaisePropertyChanged("skraarnafn");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName)
+        {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null))
+            {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+}

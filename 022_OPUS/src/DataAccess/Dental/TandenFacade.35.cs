@@ -1,0 +1,756 @@
+using System;
+using System.Collections.Generic;
+using System.Net;
+using System.Xml.Serialization;
+using System.IO;
+using System.Data;
+using OPUS.DataAccess.Dental.Resources.SchemaGenerated_V2;
+using OPUS.DataAccess.Dental;
+using OPUS.DataAccess.Dental.TandenV2;
+using OPUS.Main;
+using OPUS.General;
+using OPUS.General.Preprocessing;
+using OPUS.BusinessLogic.Controllers;
+
+namespace OPUS.DataAccess.Dental
+{
+    public partial class TandenFacade : Base
+    {
+        #region facade functions
+
+        /// <summary>
+        /// Metod som processar svarsmeddelanden mot Folk- och hälsomyndigheten.
+        /// </summary>
+        /// <param name="businessID">businessID för aktuell klinik</param>
+        /// <param name="clinicID">clinicID för aktuell klinik</param>
+        /// <returns>DataSet bestående av uppdaterade DentalCareContract och DentalCareContractMessage för in-data</returns>
+        public virtual DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
+        {
+            TandenFetcher tandenFetcher = new TandenFetcher();
+            TandenModifier tandenModifier = new TandenModifier();
+            System.Data.SqlClient.SqlTransaction transaction = null;
+            System.Data.SqlClient.SqlConnection conn = null;
+
+            tandenFetcher.LoginInfo = this.LoginInfo;
+            tandenModifier.LoginInfo = this.LoginInfo;
+
+            List<short> statuses = new List<short>();
+            statuses.Add(-1);
+            DataSet dsDentalCareContactResponse = GetDentalCareContractResponse_V2(businessID);
+            DataSet dsDentalCareContractsExisting = GetDentalCareContractsByClinicID_V2(clinicID, statuses);
+            DataSet dsErrorResponse = GetErrorResponse_V2(businessID);
+
+            DataView dvSeDentalCareContract = new DataView(dsDentalCareContractsExisting.Tables["SeDentalCareContract"]);
+            DataView dvSeDentalCareContractMessage = new DataView(dsDentalCareContractsExisting.Tables["SeDentalCareContractMessage"]);
+
+            DataRow row = null;
+            List<Guid> handledFKResponseMessages = new List<Guid>();
+            for (int i = 0; i < dsDentalCareContactResponse.Tables["ContractResponse"].Rows.Count; i++)
+            {
+                row = dsDentalCareContactResponse.Tables["ContractResponse"].Rows[i];
+                dvSeDentalCareContractMessage.RowFilter = " RequestID = '" + row["RequestID"].ToString() + "'";
+                if (dvSeDentalCareContractMessage.Count > 0)
+                {
+                    if (Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != 1)
+                    {
+                        // Ny status i meddelande
+                        dvSeDentalCareContract.RowFilter = " SeDentalCareContractID = " + dvSeDentalCareContractMessage[0]["SeDentalCareContract_ID"].ToString()
+                        + " AND SeDentalCareContractMessageID = " + dvSeDentalCareContractMessage[0]["SeDentalCareContractMessageID"].ToString();
+                        dvSeDentalCareContract[0]["DentalCareContractID"] = row["ContractID"];
+                        dvSeDentalCareContractMessage[0]["ReceivedStatus"] = 1;
+                        dvSeDentalCareContractMessage[0]["ReceivedDate"] = row["ReceivedTime"];
+                        dvSeDentalCareContractMessage[0]["ResponseMessage"] = "";
+                        dvSeDentalCareContractMessage[0]["ATBResponse"] = row["AtbUsageTotal"];
+                    }
+                    handledFKResponseMessages.Add(new Guid(row["RequestID"].ToString()));
+                }
+            }
+
+            DataRow rowError = null;
+            for (int i = 0; i < dsErrorResponse.Tables["ErrorResponse"].Rows.Count; i++)
+            {
+                rowError = dsErrorResponse.Tables["ErrorResponse"].Rows[i];
+                dvSeDentalCareContractMessage.RowFilter = "RequestID = '" + rowError["RequestID"].ToString() + "'";
+                if (dvSeDentalCareContractMessage.Count > 0)
+                {
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeDentalCareContractMessage[0]["ReceivedStatus"]) != 1)
+                    {
+                        dvSeDentalCareContractMessage[0]["ResponseMessage"] = rowError["ErrorText"];
+                        dvSeDentalCareContractMessage[0]["ReceivedStatus"] = OPUS.Main.FKResponseResultType.NotOk;
+                        dvSeDentalCareContractMessage[0]["ReceivedDate"] = rowError["ReceivedTime"];
+                        handledFKResponseMessages.Add(new Guid(rowError["RequestID"].ToString()));
+                    }
+                }
+
+            }
+
+            try
+            {
+                if (dsDentalCareContractsExisting.HasChanges())
+                {
+
+                    conn = new System.Data.SqlClient.SqlConnection(this.LoginInfo.ConnectionString);
+                    conn.Open();
+                    transaction = conn.BeginTransaction();
+
+                    this.SaveDentalCareContract_V2(dsDentalCareContractsExisting, ref transaction, ref conn);
+
+                    tandenModifier.SaveHandledFKResponseMessages_V2(ref conn, ref transaction, handledFKResponseMessages);
+
+                    transaction.Commit();
+                }
+                else
+                {
+                    conn = new System.Data.SqlClient.SqlConnection(this.LoginInfo.ConnectionString);
+                    conn.Open();
+                    transaction = conn.BeginTransaction();
+                    tandenModifier.SaveHandledFKResponseMessages_V2(ref conn, ref transaction, handledFKResponseMessages);
+                    transaction.Commit();
+                }
+                return dsDentalCareContractsExisting;
+            }
+            catch (Exception e)
+            {
+                if (transaction != null)
+                {
+                    transaction.Rollback();
+                }
+                throw e;
+            }
+        }
+
+        /// <summary>
+        /// Metod som processar svarsmeddelanden mot Folk- och hälsomyndigheten.
+        /// </summary>
+        /// <param name="businessID">businessID för aktuell klinik</param>
+        /// <param name="clinicID">clinicID för aktuell klinik</param>
+        /// <returns>DataSet bestående av uppdaterade SeClaimMessage och SeClaimMessagetreatments för in-data</returns>
+        public virtual DataSet ProcessClaimResponses_V2(int businessID, string clinicID)
+        {
+            TandenFetcher tandenFetcher = new TandenFetcher();
+            TandenModifier tandenModifier = new TandenModifier();
+            System.Data.SqlClient.SqlTransaction transaction = null;
+            System.Data.SqlClient.SqlConnection conn = null;
+
+            tandenFetcher.LoginInfo = this.LoginInfo;
+            tandenModifier.LoginInfo = this.LoginInfo;
+
+            DataSet submitClaimResponse = GetSubmitClaimResponse_V2(businessID);
+            DataSet unhandledClaimMessages = GetUnHandledClaimMessageByClinicID_V2(clinicID);
+            DataSet preAssessmentClaimResponse = GetPreAssessmentClaimResponse_V2(businessID);
+            DataSet errorResponse = GetErrorResponse_V2(businessID);
+            GetAttachmentResponse_V2(businessID);
+            DataSet sentAttachments = GetSentAttachments(businessID);
+
+            DataView dvSeClaimMessage = new DataView(unhandledClaimMessages.Tables["SeClaimMessage"]);
+            DataView dvSeClaimMessageTreatments = new DataView(unhandledClaimMessages.Tables["SeClaimMessagetreatments"]);
+
+            DataView dvClaimResponseItemResult = new DataView(submitClaimResponse.Tables["ItemResult"]);
+            DataView dvPreAssessmentItemResult = new DataView(preAssessmentClaimResponse.Tables["ItemResult"]);
+
+            DataRow row = null;
+            List<Guid> handledFKResponseMessages = new List<Guid>();
+            for (int i = 0; i < submitClaimResponse.Tables["ClaimResponse"].Rows.Count; i++)
+            {
+                row = submitClaimResponse.Tables["ClaimResponse"].Rows[i];
+                dvSeClaimMessage.RowFilter = "RequestID = '" + row["RequestID"].ToString() + "'";
+                dvClaimResponseItemResult.RowFilter = "RequestID = '" + row["RequestID"].ToString() + "'";
+
+                if (dvSeClaimMessage.Count > 0)
+                {
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    {
+                        dvSeClaimMessage[0]["ClaimID"] = row["ClaimID"];
+                        dvSeClaimMessage[0]["FKResponse"] = GetFKResponseResultType_V2(row["ClaimStatus"].ToString());
+                        dvSeClaimMessage[0]["FKResponseDate"] = row["ReceivedTime"];
+                        dvSeClaimMessage[0]["FKResponseMessage"] = "";
+                        if (row["ClaimAmount"] != DBNull.Value)
+                        {
+                            dvSeClaimMessage[0]["ClaimAmountResult"] = row["ClaimAmount"];
+                        }
+
+                        dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SEClaimMessageID"].ToString();
+                        {
+                            dvSeClaimMessage[0]["Submitted"] = 1;
+                            if (dvSeClaimMessage[0]["SubmittedDate"] == DBNull.Value)
+                                dvSeClaimMessage[0]["SubmittedDate"] = row["ReceivedTime"];
+                        }
+                        for (int j = 0; j < dvSeClaimMessageTreatments.Count; j++)
+                        {
+                            dvSeClaimMessageTreatments[j]["SubmitResult"] = "A";
+                            dvSeClaimMessageTreatments[j]["SubmitResultComment"] = "";
+                        }
+                        for (int k = 0; k < dvClaimResponseItemResult.Count; k++)
+                        {
+                            dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString() +
+                            " and ItemID = " + dvClaimResponseItemResult[k]["ItemID"].ToString();
+                            if (dvSeClaimMessageTreatments.Count > 0)
+                            {
+                                dvSeClaimMessageTreatments[0]["SubmitResult"] = dvClaimResponseItemResult[k]["ItemStatus"];
+                                dvSeClaimMessageTreatments[0]["SubmitResultComment"] = OPUS.General.Functions.NotDBNullString(dvClaimResponseItemResult[k]["ReimbursementComment"]);
+                            }
+                        }
+                    }
+                    handledFKResponseMessages.Add(new Guid(row["RequestID"].ToString()));
+                }
+            }
+
+            for (int i = 0; i < preAssessmentClaimResponse.Tables["PreAssessmentClaimResponse"].Rows.Count; i++)
+            {
+                row = preAssessmentClaimResponse.Tables["PreAssessmentClaimResponse"].Rows[i];
+                dvSeClaimMessage.RowFilter = "RequestID = '" + row["RequestID"].ToString() + "'";
+                dvPreAssessmentItemResult.RowFilter = "RequestID = '" + row["RequestID"].ToString() + "'";
+                if (dvSeClaimMessage.Count > 0)
+                {
+                    if (dvPreAssessmentItemResult.Count > 0)
+                    {
+                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                        {
+                            dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SEClaimMessageID"].ToString();
+
+                            dvSeClaimMessage[0]["ClaimID"] = row["ClaimID"];
+                            dvSeClaimMessage[0]["FKResponse"] = GetFKResponseResultType_V2(row["ClaimStatus"].ToString());
+                            dvSeClaimMessage[0]["FKResponseDate"] = row["ReceivedTime"];
+
+                            {
+                                dvSeClaimMessage[0]["Submitted"] = 1;
+                                if (dvSeClaimMessage[0]["SubmittedDate"] == DBNull.Value)
+                                    dvSeClaimMessage[0]["SubmittedDate"] = row["ReceivedTime"];
+                            }
+
+                            for (int j = 0; j < dvPreAssessmentItemResult.Count; j++)
+                            {
+                                dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString() +
+                                " and ItemID = " + dvPreAssessmentItemResult[j]["ItemID"].ToString();
+
+                                if (dvSeClaimMessageTreatments.Count > 0 && OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                                {
+                                    dvSeClaimMessageTreatments[0]["SubmitResult"] = dvPreAssessmentItemResult[j]["ItemStatus"];
+                                    dvSeClaimMessageTreatments[0]["SubmitResultComment"] = OPUS.General.Functions.NotDBNullString(dvPreAssessmentItemResult[j]["ReimbursementComment"]);
+                                }
+                            }
+
+                        }
+                    }
+                    handledFKResponseMessages.Add(new Guid(row["RequestID"].ToString()));
+                }
+            }
+
+            DataRow rowError = null;
+            for (int i = 0; i < errorResponse.Tables["ErrorResponse"].Rows.Count; i++)
+            {
+                rowError = errorResponse.Tables["ErrorResponse"].Rows[i];
+                dvSeClaimMessage.RowFilter = "RequestID = '" + rowError["RequestID"].ToString() + "'";
+                if (dvSeClaimMessage.Count > 0)
+                {
+                    dvSeClaimMessageTreatments.RowFilter = "SeClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString();
+
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    {
+                        dvSeClaimMessage[0]["FkResponseMessage"] = rowError["ErrorText"];
+                        dvSeClaimMessage[0]["FKResponse"] = OPUS.Main.FKResponseResultType.NotOk;
+                        dvSeClaimMessage[0]["FKResponseDate"] = rowError["ReceivedTime"];
+
+                        if (OPUS.General.Functions.NotDBNullString(rowError["ErrorCode"]) == "002")
+                        {
+                            dvSeClaimMessage[0]["Submitted"] = 0;
+                            dvSeClaimMessage[0]["SubmittedDate"] = System.DBNull.Value;
+                            dvSeClaimMessage[0]["FKResponseDate"] = rowError["ReceivedTime"];
+                            dvSeClaimMessage[0]["FKResponse"] = FKResponseResultType.TechnicalError;
+                        }
+
+                        for (int j = 0; j < dvSeClaimMessageTreatments.Count; j++)
+                        {
+                            dvSeClaimMessageTreatments[j]["SubmitResult"] = "D";
+                            dvSeClaimMessageTreatments[j]["SubmitResultComment"] = OPUS.General.Functions.NotDBNullString(rowError["ErrorText"]);
+                        }
+                    }
+                    handledFKResponseMessages.Add(new Guid(rowError["RequestID"].ToString()));
+                }
+            }
+
+            #region skickat men error, de har ej egen saksidentifiering - bortse från den
+            using (DataView dvsentAttachment = new DataView(sentAttachments.Tables[0]))
+            {
+                for (int i = 0; i < errorResponse.Tables["ErrorResponse"].Rows.Count; i++)
+                {
+                    rowError = errorResponse.Tables["ErrorResponse"].Rows[i];
+                    dvsentAttachment.RowFilter = "RequestID = '" + rowError["RequestID"].ToString() + "'";
+                    if (dvsentAttachment.Count > 0)
+                    {
+                        int errorCode = Convert.ToInt32(rowError["ErrorCode"]);
+                        Guid Id = new Guid(dvsentAttachment[0]["RequestID"].ToString());
+                        FileController fc = new FileController();
+                        fc.SetTransactionContext(transaction);
+                        int cu = int.Parse(dvsentAttachment[0]["SeClaimMessage_SeClaimMessageID"].ToString());
+                        fc.UpdateFileItemClaim(Id, cu, errorCode);
+                        handledFKResponseMessages.Add(Id);
+                    }
+                }
+            }
+            #endregion
+
+            try
+            {
+                if (unhandledClaimMessages.HasChanges())
+                {
+
+                    conn = new System.Data.SqlClient.SqlConnection(this.LoginInfo.ConnectionString);
+                    conn.Open();
+                    transaction = conn.BeginTransaction();
+
+                    this.UpdateSeClaimMessageTable_V2(ref conn, ref transaction, ref unhandledClaimMessages);
+
+                    tandenModifier.SaveHandledFKResponseMessages_V2(ref conn, ref transaction, handledFKResponseMessages);
+
+                    transaction.Commit();
+                }
+                else
+                {
+                    conn = new System.Data.SqlClient.SqlConnection(this.LoginInfo.ConnectionString);
+                    conn.Open();
+                    transaction = conn.BeginTransaction();
+                    tandenModifier.SaveHandledFKResponseMessages_V2(ref conn, ref transaction, handledFKResponseMessages);
+                    transaction.Commit();
+                }
+                return unhandledClaimMessages;
+            }
+            catch (Exception e)
+            {
+                if (transaction != null)
+                {
+                    transaction.Rollback();
+                }
+                throw e;
+            }
+        }
+
+        private DataSet GetSentAttachments(int businessID)
+        {
+            return this.GetSentAttachements_V2(businessID, Guid.Empty);
+        }
+
+        private DataSet GetAttachmentResponse_V2(int businessID)
+        {
+            return this.GetAttachmentResponse_V2(businessID, Guid.Empty);
+        }
+
+
+
+        private DataSet GetSentAttachements_V2(Int32 businessID, Guid guid)
+        {
+            TandenFetcher tf = new TandenFetcher();
+            tf.LoginInfo = this.LoginInfo;
+            return tf.GetSentAttachementsByBusinessID_V2(businessID, FKResoponseType.Error);
+        }
+        private DataSet GetAttachmentResponse_V2(int businessID, Guid guid)
+        {
+            TandenFetcher tandenFetcher = new TandenFetcher();
+            tandenFetcher.LoginInfo = this.LoginInfo;
+            var ms = default(System.IO.MemoryStream);
+            object responseObject = null;
+
+            GetMessageResponseType message = null;
+            SendAttachmentResponse2Type response = null;
+            DataSet ds = tandenFetcher.GetUnhandeledMessagesByBusinessID_V2(businessID, FKResoponseType.SendAttachmentResponse, guid);
+
+            DataSet attachmentResponse = new DataSet();
+            attachmentResponse.Tables.Add(new DataTable("AttachmentResponse"));
+            DataRow row = null;
+            attachmentResponse.Tables["AttachmentResponse"].Columns.Add("RequestID", typeof(Guid));
+            attachmentResponse.Tables["AttachmentResponse"].Columns.Add("ReceivedTime", typeof(DateTime));
+
+            for (int i = 0; i < ds.Tables["SeFKResponseMessage"].Rows.Count; i++)
+            {
+                row = null;
+                XmlSerializer serializer = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType));
+                System.Runtime.Serialization.Formatters.Binary.BinaryFormatter v = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
+
+                v.Binder = new OPUS.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
+                ms = new System.IO.MemoryStream((byte[])ds.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
+
+                responseObject = v.Deserialize(ms);
+                if (responseObject.GetType() == typeof(GetMessageResponseType)) //version1
+                {
+                    message = (GetMessageResponseType)(GetMessageResponseType)responseObject;
+                }
+                else
+                {
+                    message = (GetMessageResponseType)responseObject;
+                }
+                response = (SendAttachmentResponse2Type)(SendAttachmentResponse2Type)message.Item;
+                ms.Close();
+                if (response.requestid != "")
+                { //skickade attachment
+                    row = attachmentResponse.Tables["AttachmentResponse"].NewRow();
+                    row["RequestID"] = new Guid(response.requestid);
+                    row["ReceivedTime"] = (DateTime)ds.Tables["SeFKResponseMessage"].Rows[i]["ReceivedTime"];
+                    attachmentResponse.Tables["AttachmentResponse"].Rows.Add(row);
+                }
+            }
+            return attachmentResponse;
+        }
+
+        public virtual DataSet ProcessClaimResponses_V2(int businessID, string clinicID, Guid requestID)
+        {
+            TandenFetcher tandenFetcher = new TandenFetcher();
+            TandenModifier tandenModifier = new TandenModifier();
+            System.Data.SqlClient.SqlTransaction transaction = null;
+            System.Data.SqlClient.SqlConnection conn = null;
+
+            tandenFetcher.LoginInfo = this.LoginInfo;
+            tandenModifier.LoginInfo = this.LoginInfo;
+
+            DataSet submitClaimResponse = GetSubmitClaimResponse_V2(businessID, requestID);
+            DataSet unhandledClaimMessages = GetUnHandledClaimMessageByClinicID_V2(clinicID);
+            DataSet preAssessmentClaimResponse = GetPreAssessmentClaimResponse_V2(businessID, requestID);
+            DataSet errorResponse = GetErrorResponse_V2(businessID, requestID);
+            DataSet attachmentResponse = GetAttachmentResponse_V2(businessID, requestID);
+
+            DataView dvSeClaimMessage = new DataView(unhandledClaimMessages.Tables["SeClaimMessage"]);
+            DataView dvSeClaimMessageTreatments = new DataView(unhandledClaimMessages.Tables["SeClaimMessagetreatments"]);
+
+            DataView dvClaimResponseItemResult = new DataView(submitClaimResponse.Tables["ItemResult"]);
+            DataView dvPreAssessmentItemResult = new DataView(preAssessmentClaimResponse.Tables["ItemResult"]);
+
+            DataRow row = null;
+            List<Guid> handledFKResponseMessages = new List<Guid>();
+            for (int i = 0; i < submitClaimResponse.Tables["ClaimResponse"].Rows.Count; i++)
+            {
+                row = submitClaimResponse.Tables["ClaimResponse"].Rows[i];
+                dvSeClaimMessage.RowFilter = "RequestID = '" + row["RequestID"].ToString() + "'";
+                dvClaimResponseItemResult.RowFilter = "RequestID = '" + row["RequestID"].ToString() + "'";
+
+                if (dvSeClaimMessage.Count > 0)
+                {
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    {
+                        dvSeClaimMessage[0]["ClaimID"] = row["ClaimID"];
+                        dvSeClaimMessage[0]["FKResponse"] = GetFKResponseResultType_V2(row["ClaimStatus"].ToString());
+                        dvSeClaimMessage[0]["FKResponseDate"] = row["ReceivedTime"];
+                        dvSeClaimMessage[0]["FKResponseMessage"] = "";
+                        if (row["ClaimAmount"] != DBNull.Value)
+                        {
+                            dvSeClaimMessage[0]["ClaimAmountResult"] = row["ClaimAmount"];
+                        }
+
+                        dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SEClaimMessageID"].ToString();
+                        dvSeClaimMessage[0]["Submitted"] = 1;
+                        if (dvSeClaimMessage[0]["SubmittedDate"] == DBNull.Value)
+                            dvSeClaimMessage[0]["SubmittedDate"] = row["ReceivedTime"];
+
+                        for (int j = 0; j < dvSeClaimMessageTreatments.Count; j++)
+                        {
+                            dvSeClaimMessageTreatments[j]["SubmitResult"] = "A";
+                            dvSeClaimMessageTreatments[j]["SubmitResultComment"] = "";
+                        }
+                        for (int k = 0; k < dvClaimResponseItemResult.Count; k++)
+                        {
+
+                            dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString() +
+                            " and ItemID = " + dvClaimResponseItemResult[k]["ItemID"].ToString();
+                            if (dvSeClaimMessageTreatments.Count > 0)
+                            {
+                                dvSeClaimMessageTreatments[0]["SubmitResult"] = dvClaimResponseItemResult[k]["ItemStatus"];
+                                dvSeClaimMessageTreatments[0]["SubmitResultComment"] = OPUS.General.Functions.NotDBNullString(dvClaimResponseItemResult[k]["ReimbursementComment"]);
+                            }
+                        }
+                    }
+
+                    handledFKResponseMessages.Add(new Guid(row["RequestID"].ToString()));
+                }
+            }
+
+            for (int i = 0; i < preAssessmentClaimResponse.Tables["PreAssessmentClaimResponse"].Rows.Count; i++)
+            {
+                row = preAssessmentClaimResponse.Tables["PreAssessmentClaimResponse"].Rows[i];
+                dvSeClaimMessage.RowFilter = "RequestID = '" + row["RequestID"].ToString() + "'";
+                dvPreAssessmentItemResult.RowFilter = "RequestID = '" + row["RequestID"].ToString() + "'";
+                if (dvSeClaimMessage.Count > 0)
+                {
+                    if (dvPreAssessmentItemResult.Count > 0)
+                    {
+                        if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                        {
+                            dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SEClaimMessageID"].ToString();
+
+                            dvSeClaimMessage[0]["ClaimID"] = row["ClaimID"];
+                            dvSeClaimMessage[0]["FKResponse"] = GetFKResponseResultType_V2(row["ClaimStatus"].ToString());
+                            dvSeClaimMessage[0]["FKResponseDate"] = row["ReceivedTime"];
+                            dvSeClaimMessage[0]["Submitted"] = 1;
+                            if (dvSeClaimMessage[0]["SubmittedDate"] == DBNull.Value)
+                                dvSeClaimMessage[0]["SubmittedDate"] = row["ReceivedTime"];
+
+                            for (int j = 0; j < dvPreAssessmentItemResult.Count; j++)
+                            {
+                                dvSeClaimMessageTreatments.RowFilter = "SEClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString() +
+                                " and ItemID = " + dvPreAssessmentItemResult[j]["ItemID"].ToString();
+                                if (dvSeClaimMessageTreatments.Count > 0 && OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                                {
+                                    dvSeClaimMessageTreatments[0]["SubmitResult"] = dvPreAssessmentItemResult[j]["ItemStatus"];
+                                    dvSeClaimMessageTreatments[0]["SubmitResultComment"] = dvPreAssessmentItemResult[j]["ReimbursementComment"];
+                                }
+                            }
+
+                        }
+                    }
+                    handledFKResponseMessages.Add(new Guid(row["RequestID"].ToString()));
+                }
+            }
+
+            DataRow rowError = null;
+            for (int i = 0; i < errorResponse.Tables["ErrorResponse"].Rows.Count; i++)
+            {
+                rowError = errorResponse.Tables["ErrorResponse"].Rows[i];
+                dvSeClaimMessage.RowFilter = "RequestID = '" + rowError["RequestID"].ToString() + "'";
+                if (dvSeClaimMessage.Count > 0)
+                {
+                    dvSeClaimMessageTreatments.RowFilter = "SeClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString();
+
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    {
+                        dvSeClaimMessage[0]["FkResponseMessage"] = rowError["ErrorText"];
+                        dvSeClaimMessage[0]["FKResponse"] = OPUS.Main.FKResponseResultType.NotOk;
+                        dvSeClaimMessage[0]["FKResponseDate"] = rowError["ReceivedTime"];
+
+                        if (OPUS.General.Functions.NotDBNullString(rowError["ErrorCode"]) == "002")
+                        {
+                            dvSeClaimMessage[0]["Submitted"] = 0;
+                            dvSeClaimMessage[0]["SubmittedDate"] = System.DBNull.Value;
+                            dvSeClaimMessage[0]["FKResponseDate"] = rowError["ReceivedTime"];
+                            dvSeClaimMessage[0]["FKResponse"] = FKResponseResultType.TechnicalError;
+                        }
+
+                        for (int j = 0; j < dvSeClaimMessageTreatments.Count; j++)
+                        {
+                            dvSeClaimMessageTreatments[j]["SubmitResult"] = "D";
+                            dvSeClaimMessageTreatments[j]["SubmitResultComment"] = rowError["ErrorText"];
+                        }
+                    }
+                    handledFKResponseMessages.Add(new Guid(rowError["RequestID"].ToString()));
+                }
+            }
+
+            DataRow rowAttachment = null;
+            for (int i = 0; i < attachmentResponse.Tables["AttachmentResponse"].Rows.Count; i++)
+            {
+                rowAttachment = attachmentResponse.Tables["AttachmentResponse"].Rows[i];
+                dvSeClaimMessage.RowFilter = "RequestID = '" + rowAttachment["RequestID"].ToString() + "'";
+                if (dvSeClaimMessage.Count > 0)
+                {
+                    dvSeClaimMessageTreatments.RowFilter = "SeClaimMessage_ID = " + dvSeClaimMessage[0]["SeClaimMessageID"].ToString();
+
+                    if (OPUS.General.Functions.NotDBNullInt(dvSeClaimMessage[0]["FKResponse"]) != 1)
+                    {
+                        dvSeClaimMessage[0]["FKResponse"] = OPUS.Main.FKResponseResultType.NotOk;
+                        dvSeClaimMessage[0]["FKResponseDate"] = rowAttachment["ReceivedTime"];
+
+                        for (int j = 0; j < dvSeClaimMessageTreatments.Count; j++)
+                        {
+                            dvSeClaimMessageTreatments[j]["SubmitResult"] = "D";
+                            dvSeClaimMessageTreatments[j]["SubmitResultComment"] = "Error in ProcessClaim";
+                        }
+                    }
+                    Guid RequestId = new Guid(rowAttachment["RequestID"].ToString());
+                    conn = new System.Data.SqlClient.SqlConnection(this.LoginInfo.ConnectionString);
+                    conn.Open();
+                    transaction = conn.BeginTransaction();
+                    FileController fc = new FileController();
+                    fc.SetTransactionContext(transaction);
+                    fc.UpdateFileItemClaim(RequestId, int.Parse(dvSeClaimMessage[0]["SeClaimMessageID"].ToString()), 2, 1000);
+                    handledFKResponseMessages.Add(RequestId);
+                }
+            }
+            try
+            {
+                if (unhandledClaimMessages.HasChanges())
+                {
+
+                    conn = new System.Data.SqlClient.SqlConnection(this.LoginInfo.ConnectionString);
+                    conn.Open();
+                    transaction = conn.BeginTransaction();
+
+                    this.UpdateSeClaimMessageTable_V2(ref conn, ref transaction, ref unhandledClaimMessages);
+
+                    tandenModifier.SaveHandledFKResponseMessages_V2(ref conn, ref transaction, handledFKResponseMessages);
+
+                    transaction.Commit();
+                }
+                else
+                {
+                    conn = new System.Data.SqlClient.SqlConnection(this.LoginInfo.ConnectionString);
+                    conn.Open();
+                    transaction = conn.BeginTransaction();
+                    tandenModifier.SaveHandledFKResponseMessages_V2(ref conn, ref transaction, handledFKResponseMessages);
+                    transaction.Commit();
+                }
+                return unhandledClaimMessages;
+            }
+            catch (Exception e)
+            {
+                if (transaction != null)
+                {
+                    transaction.Rollback();
+                }
+                throw e;
+            }
+        }
+
+        private short GetFKResponseResultType_V2(string s)
+        {
+            switch (s.Trim().ToUpper())
+            {
+                case "A":
+                case "1":
+                    return 1;
+                case "D":
+                case "2":
+                    return 2;
+                case "3":
+                    return 3;
+                case "P":
+                    return 5;//new status in 1.1
+                case "M":
+                    return 4;
+                case "S":
+                    return 6;
+                default:
+                    return 0;
+            }
+        }
+
+        public virtual Guid TandenTestRoundTrip_V2(string strUserSSN, int businessID, string organizationNo, string clinicID, string dentistID)
+        {
+            DataSet ds = new DataSet();
+            OpusException opusException = null;
+
+            ResponseType response = null;
+
+            if (!this.VerifyData_V2(organizationNo, strUserSSN, clinicID, dentistID))
+            {
+                return System.Guid.Empty;
+            }
+            try
+            {
+                TestRoundTripRequestType trequest = new TestRoundTripRequestType();
+                TandenService ts = new OPUS.DataAccess.Dental.TandenV2.TandenService(this.UrlEndpoint, this.WSDefaultTimeout);
+
+                ts.ClientCertificates.Add(GetTandenCertificate_V2(businessID));
+                trequest.requestid = System.Guid.NewGuid().ToString();
+
+                trequest.productname = _productname;
+                trequest.versionnumber = _productVersion;
+                trequest.organizationnumber = organizationNo.Replace("-", "");
+                trequest.organizationnumber = trequest.organizationnumber.Replace(" ", "");
+                trequest.clinicid = clinicID;
+                trequest.vendorname = _vendorname;
+                trequest.userid = strUserSSN.Replace("-", "");
+
+                trequest.shsinvokedinterface = OPUS.DataAccess.Dental.TandenV2.RequestTypeShsinvokedinterface.TestRoundTrip;
+                trequest.shsinvokedinterfaceSpecified = true;
+
+                response = ts.FKTVTestRoundTrip(trequest);
+            }
+            catch (Exception e)
+            {
+                OpusException ex = null;
+                if (e.GetType() == typeof(System.Net.WebException))
+                {
+                    ex = new OpusException("An error occured while trying to access the network",
+                        OpusExceptionType.ServerGeneral, (WebException)e);
+                }
+                else
+                {
+                    if (e.GetType() == typeof(System.Web.Services.Protocols.SoapException))
+                    {
+                        System.Web.Services.Protocols.SoapException se = (System.Web.Services.Protocols.SoapException)e;
+                        ex = new OpusException(se.Detail.InnerText, OpusExceptionType.ServerGeneral, se);
+                    }
+                    else if (e.GetType() == typeof(OpusException))
+                    {
+                        ex = (OpusException)e;
+                    }
+                    else
+                    {
+                        ex = new OpusException(e.Message, OpusExceptionType.ServerGeneral, e);
+                    }
+                }
+                throw ex;
+            }
+            if (response == null)
+            {
+                opusException = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
+            }
+            else if (response.GetType() == typeof(ErrorResponseType))
+            {
+                ErrorResponseType error = (ErrorResponseType)response;
+                opusException = this.GetOpusException_V2(error, true);
+            }
+
+            if (opusException != null)
+            {
+                throw opusException;
+            }
+            return new Guid(response.requestid);
+        }
+
+
+        public virtual DataSet GetTestRoundTripResponse_V2(int businessID)
+        {
+            TandenFetcher tandenFetcher = new TandenFetcher();
+            tandenFetcher.LoginInfo = this.LoginInfo;
+            var ms = default(System.IO.MemoryStream);
+            object responseObject = null;
+
+            GetMessageResponseType message = null;
+            TestRoundTripResponseType response = null;
+
+            DataSet ds = tandenFetcher.GetUnhandeledMessagesByBusinessID_V2(businessID, FKResoponseType.TestRoundTrip);
+
+            DataSet DentalCareContractResponse = new DataSet();
+            DentalCareContractResponse.Tables.Add(new DataTable("TestRoundTripResponse"));
+            DataRow row = null;
+            DentalCareContractResponse.Tables["TestRoundTripResponse"].Columns.Add("RequestID", typeof(Guid));
+            DentalCareContractResponse.Tables["TestRoundTripResponse"].Columns.Add("ReceivedTime", typeof(DateTime));
+
+            for (int i = 0; i < ds.Tables["SeFKResponseMessage"].Rows.Count; i++)
+            {
+                row = DentalCareContractResponse.Tables["TestRoundTripResponse"].NewRow();
+
+                XmlSerializer serializer = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV2.ResponseType));
+                System.Runtime.Serialization.Formatters.Binary.BinaryFormatter v = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
+
+                v.Binder = new OPUS.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
+                ms = new MemoryStream((byte[])ds.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
+
+                responseObject = v.Deserialize(ms);
+                if (responseObject.GetType() == typeof(GetMessageResponseType)) //version1
+                {
+                    message = (GetMessageResponseType)(GetMessageResponseType)responseObject;
+                }
+                else
+                {
+                    message = (GetMessageResponseType)responseObject;
+                }
+                response = (TestRoundTripResponseType)(TestRoundTripResponseType)message.Item;
+
+                ms.Close();
+
+                row["RequestID"] = new Guid(response.requestid);
+                row["ReceivedTime"] = (DateTime)ds.Tables["SeFKResponseMessage"].Rows[i]["ReceivedTime"];
+
+                DentalCareContractResponse.Tables["TestRoundTripResponse"].Rows.Add(row);
+
+            }
+
+            return DentalCareContractResponse;
+        }
+
+
+
+
+
+        #endregion
+
+    }
+}

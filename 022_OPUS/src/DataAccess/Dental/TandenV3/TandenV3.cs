@@ -1,0 +1,753 @@
+namespace OPUS.DataAccess.Dental.TandenV3 {
+    using System.Xml.Serialization;
+
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CheckPatientRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CheckPatientRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(RegisterPatientRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(FullClaimRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(FullClaimRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PreAssessmentClaimRequest2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PreAssessmentClaimRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PreAssessmentSTBRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(GetMessageRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SubscriptionDentalCareNotificationRequest2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SubscriptionDentalCareNotificationRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SendAttachmentRequest2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(TestRoundTripRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ReverseClaimRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(StatisticalVisitRequest3Type))]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class RequestType : TandenMessageType {
+        
+        private string shsinvokedinterfaceField;
+        
+        private string vendornameField;
+        
+        private string productnameField;
+        
+        private string versionnumberField;
+        
+        private string useridField;
+        
+        [System.Xml.Serialization.XmlAttributeAttribute("shs-invoked-interface")]
+        public string shsinvokedinterface {
+            get {
+                return this.shsinvokedinterfaceField;
+            }
+            set {
+                this.shsinvokedinterfaceField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlAttributeAttribute("vendor-name")]
+        public string vendorname {
+            get {
+                return this.vendornameField;
+            }
+            set {
+                this.vendornameField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlAttributeAttribute("product-name")]
+        public string productname {
+            get {
+                return this.productnameField;
+            }
+            set {
+                this.productnameField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlAttributeAttribute("version-number")]
+        public string versionnumber {
+            get {
+                return this.versionnumberField;
+            }
+            set {
+                this.versionnumberField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlAttributeAttribute("user-id")]
+        public string userid {
+            get {
+                return this.useridField;
+            }
+            set {
+                this.useridField = value;
+            }
+        }
+    }
+
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(RequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CheckPatientRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CheckPatientRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(RegisterPatientRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(FullClaimRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(FullClaimRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PreAssessmentClaimRequest2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PreAssessmentClaimRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PreAssessmentSTBRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(GetMessageRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SubscriptionDentalCareNotificationRequest2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SubscriptionDentalCareNotificationRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SendAttachmentRequest2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(TestRoundTripRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ReverseClaimRequestType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(StatisticalVisitRequest3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ResponseType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ErrorResponseType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CheckPatientResponseBaseType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(TestConnectivityResponseType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ReceiptType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(RegisterPatientResponseType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ValidateClaimResponse2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ValidateClaimResponse3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CheckPatientResponse2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CheckPatientResponse3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(GetMessageResponseType))]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public abstract partial class TandenMessageType {
+        
+        private string organizationnumberField;
+        
+        private string requestidField;
+        
+        [System.Xml.Serialization.XmlAttributeAttribute("organization-number", DataType="positiveInteger")]
+        public string organizationnumber {
+            get {
+                return this.organizationnumberField;
+            }
+            set {
+                this.organizationnumberField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlAttributeAttribute("request-id")]
+        public string requestid {
+            get {
+                return this.requestidField;
+            }
+            set {
+                this.requestidField = value;
+            }
+        }
+    }
+
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ErrorType {
+        
+        private string errorcodeField;
+        
+        private string errortextField;
+        
+        private string errordetailsField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("error-code")]
+        public string errorcode {
+            get {
+                return this.errorcodeField;
+            }
+            set {
+                this.errorcodeField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("error-text")]
+        public string errortext {
+            get {
+                return this.errortextField;
+            }
+            set {
+                this.errortextField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("error-details")]
+        public string errordetails {
+            get {
+                return this.errordetailsField;
+            }
+            set {
+                this.errordetailsField = value;
+            }
+        }
+    }
+
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ReverseClaimResponse2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ReverseClaimResponseType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ErrorMessageType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PaymentSpecificationResponse2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SubscriptionDentalCareNotificationResponse3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SubscriptionDentalCareNotificationResponseType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SendAttachmentResponse2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PreAssessmentSTBResponse3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PreAssessmentClaimResponse2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PreAssessmentClaimResponse3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(ClaimResponseType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SubmitClaimResponse2Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(SubmitClaimResponse3Type))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(TestRoundTripResponseType))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(QueueEmptyResponseType))]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public abstract partial class AsyncResponseContentType {
+        
+        private string requestidField;
+        
+        [System.Xml.Serialization.XmlAttributeAttribute("request-id")]
+        public string requestid {
+            get {
+                return this.requestidField;
+            }
+            set {
+                this.requestidField = value;
+            }
+        }
+    }
+
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PAClaimItemResultType {
+        
+        private PAClaimItemStatusType statusField;
+        
+        private string reimbursementcommentField;
+        
+        private string diagnosisField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string itemidField;
+        
+        public PAClaimItemStatusType status {
+            get {
+                return this.statusField;
+            }
+            set {
+                this.statusField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("reimbursement-comment")]
+        public string reimbursementcomment {
+            get {
+                return this.reimbursementcommentField;
+            }
+            set {
+                this.reimbursementcommentField = value;
+            }
+        }
+        
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ReverseClaimResponse2Type : AsyncResponseContentType {
+        
+        private ReverseClaimStatusType statusField;
+        
+        private string correctioncaseidField;
+        
+        private CommentaryType[] commentaryField;
+        
+        public ReverseClaimStatusType status {
+            get {
+                return this.statusField;
+            }
+            set {
+                this.statusField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("correction-case-id", DataType="positiveInteger")]
+        public string correctioncaseid {
+            get {
+                return this.correctioncaseidField;
+            }
+            set {
+                this.correctioncaseidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("commentary")]
+        public CommentaryType[] commentary {
+            get {
+                return this.commentaryField;
+            }
+            set {
+                this.commentaryField = value;
+            }
+        }
+
+        public static explicit operator DataAccess.Dental.TandenV4.ReverseClaimResponse2Type(ReverseClaimResponse2Type msg) {
+            var target = new DataAccess.Dental.TandenV4.ReverseClaimResponse2Type() {
+                requestid = msg.requestid,
+                status = (DataAccess.Dental.TandenV4.ReverseClaimStatusType)msg.status,
+                correctioncaseid = msg.correctioncaseid,
+            };
+
+            if (msg.commentary != null) {
+                target.commentary = new DataAccess.Dental.TandenV4.CommentaryType[msg.commentary.Length];
+                for (var i = 0; i < msg.commentary.Length; i++) {
+                    target.commentary[i] = new DataAccess.Dental.TandenV4.CommentaryType() {
+                        code = msg.commentary[i].code,
+                        commentary = msg.commentary[i].commentary,
+                        id = msg.commentary[i].id
+                    };
+                }
+            }
+
+            return target;
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ReverseClaimResponseType : AsyncResponseContentType {
+        
+        private ReverseClaimStatusType statusField;
+        
+        private string correctioncaseidField;
+        
+        public ReverseClaimStatusType status {
+            get {
+                return this.statusField;
+            }
+            set {
+                this.statusField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("correction-case-id", DataType="positiveInteger")]
+        public string correctioncaseid {
+            get {
+                return this.correctioncaseidField;
+            }
+            set {
+                this.correctioncaseidField = value;
+            }
+        }
+
+        public static explicit operator DataAccess.Dental.TandenV4.ReverseClaimResponseType(ReverseClaimResponseType msg) {
+            var target = new DataAccess.Dental.TandenV4.ReverseClaimResponseType() {
+                requestid = msg.requestid,
+                status = (DataAccess.Dental.TandenV4.ReverseClaimStatusType)msg.status,
+                correctioncaseid = msg.correctioncaseid,
+            };
+            return target;
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ErrorMessageType : AsyncResponseContentType {
+        
+        private ErrorType[] errorField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("error")]
+        public ErrorType[] error {
+            get {
+                return this.errorField;
+            }
+            set {
+                this.errorField = value;
+            }
+        }
+
+        public static explicit operator DataAccess.Dental.TandenV4.ErrorMessageType(ErrorMessageType msg) {
+            var target = new DataAccess.Dental.TandenV4.ErrorMessageType() { requestid = msg.requestid };
+            if (msg.error != null) {
+                var target_error = new DataAccess.Dental.TandenV4.ErrorType[msg.error.Length];
+                target.error = target_error;
+
+                for (var i = 0; i < msg.error.Length; i++) {
+
+                    target.error[i] = new DataAccess.Dental.TandenV4.ErrorType() {
+                        errorcode = msg.error[i].errorcode,
+                        errordetails = msg.error[i].errordetails,
+                        errortext = msg.error[i].errortext
+                    };
+                }
+            }
+
+            return target;
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PaymentSpecificationResponse2Type : AsyncResponseContentType {
+        
+        private string clinicidField;
+        
+        private string paymentidField;
+        
+        private decimal totalamountField;
+        
+        private System.DateTime issuedateField;
+        
+        private PaymentSpecificationResponse2TypeReimbursedclaim[] reimbursedclaimField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("payment-id")]
+        public string paymentid {
+            get {
+                return this.paymentidField;
+            }
+            set {
+                this.paymentidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("total-amount")]
+        public decimal totalamount {
+            get {
+                return this.totalamountField;
+            }
+            set {
+                this.totalamountField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("issue-date", DataType="date")]
+        public System.DateTime issuedate {
+            get {
+                return this.issuedateField;
+            }
+            set {
+                this.issuedateField = value;
+            }
+        }
+
+        [System.Xml.Serialization.XmlElementAttribute("reimbursed-claim")]
+        public PaymentSpecificationResponse2TypeReimbursedclaim[] reimbursedclaim {
+            get {
+                return this.reimbursedclaimField;
+            }
+            set {
+                this.reimbursedclaimField = value;
+            }
+        }
+
+        public static explicit operator DataAccess.Dental.TandenV4.PaymentSpecificationResponse2Type(PaymentSpecificationResponse2Type msg) {
+            var target = new DataAccess.Dental.TandenV4.PaymentSpecificationResponse2Type();
+
+            target.clinicid = msg.clinicid;
+            target.issuedate = msg.issuedate;
+            target.paymentid = msg.paymentid;
+            target.requestid = msg.requestid;
+            target.totalamount = msg.totalamount;
+
+            if (msg.reimbursedclaim != null) {
+                var target_reimbursed = new DataAccess.Dental.TandenV4.PaymentSpecificationResponse2TypeReimbursedclaim[msg.reimbursedclaim.Length];
+                target.reimbursedclaim = target_reimbursed;
+
+                for (var i = 0; i< msg.reimbursedclaim.Length; i++) {
+                    target.reimbursedclaim[i] = new DataAccess.Dental.TandenV4.PaymentSpecificationResponse2TypeReimbursedclaim() {
+                        claimamount = msg.reimbursedclaim[i].claimamount,
+                        claimid = msg.reimbursedclaim[i].claimid
+                    };
+                }
+            }
+            return target;
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PaymentSpecificationResponse2TypeReimbursedclaim {
+        
+        private string claimidField;
+        
+        private decimal claimamountField;
+        
+        private string itemField;
+        
+        private ItemChoiceType10 itemElementNameField;
+        
+        private string originalclaimidField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("claim-id", DataType="nonNegativeInteger")]
+        public string claimid {
+            get {
+                return this.claimidField;
+            }
+            set {
+                this.claimidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("claim-amount")]
+        public decimal claimamount {
+            get {
+                return this.claimamountField;
+            }
+            set {
+                this.claimamountField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.itemField;
+            }
+            set {
+                this.itemField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType10 ItemElementName {
+            get {
+                return this.itemElementNameField;
+            }
+            set {
+                this.itemElementNameField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("original-claim-id", DataType="nonNegativeInteger")]
+        public string originalclaimid {
+            get {
+                return this.originalclaimidField;
+            }
+            set {
+                this.originalclaimidField = value;
+            }
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class SubscriptionDentalCareNotificationResponse3Type : AsyncResponseContentType {
+        
+        private string contractidField;
+        
+        private string totalreimbursementamountField;
+        
+        private string rfridField;
+        
+        private RfrStatus rfrstatusField;
+        
+        private bool rfrstatusFieldSpecified;
+        
+        private CommentaryType[] commentaryField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("contract-id", DataType="positiveInteger")]
+        public string contractid {
+            get {
+                return this.contractidField;
+            }
+            set {
+                this.contractidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("total-reimbursement-amount", DataType="nonNegativeInteger")]
+        public string totalreimbursementamount {
+            get {
+                return this.totalreimbursementamountField;
+            }
+            set {
+                this.totalreimbursementamountField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("rfr-id", DataType="positiveInteger")]
+        public string rfrid {
+            get {
+                return this.rfridField;
+            }
+            set {
+                this.rfridField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("rfr-status")]
+        public RfrStatus rfrstatus {
+            get {
+                return this.rfrstatusField;
+            }
+            set {
+                this.rfrstatusField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool rfrstatusSpecified {
+            get {
+                return this.rfrstatusFieldSpecified;
+            }
+            set {
+                this.rfrstatusFieldSpecified = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("commentary")]
+        public CommentaryType[] commentary {
+            get {
+                return this.commentaryField;
+            }
+            set {
+                this.commentaryField = value;
+            }
+        }
+
+        public static explicit operator DataAccess.Dental.TandenV4.SubscriptionDentalCareNotificationResponse3Type(SubscriptionDentalCareNotificationResponse3Type msg) {
+            var target = new DataAccess.Dental.TandenV4.SubscriptionDentalCareNotificationResponse3Type() {
+                requestid = msg.requestid,
+                contractid = msg.contractid,
+                totalreimbursementamount = msg.totalreimbursementamount,
+                rfrid = msg.rfrid,
+                rfrstatus = (DataAccess.Dental.TandenV4.RfrStatus)msg.rfrstatus,
+                rfrstatusSpecified = msg.rfrstatusSpecified,
+            };
+
+            if (msg.commentary != null) {
+                target.commentary = new DataAccess.Dental.TandenV4.CommentaryType[msg.commentary.Length];
+                for (var i = 0; i < msg.commentary.Length; i++) {
+                    target.commentary[i] = new DataAccess.Dental.TandenV4.CommentaryType() {
+                        code = msg.commentary[i].code,
+                        commentary = msg.commentary[i].commentary,
+                        id = msg.commentary[i].id
+                    };
+                }
+            }
+
+            return target;
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class SubscriptionDentalCareNotificationResponseType : AsyncResponseContentType {
+        
+        private string contractidField;
+        
+        private string atbusagetotalField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("contract-id", DataType="positiveInteger")]
+        public string contractid {
+            get {
+                return this.contractidField;
+            }
+            set {
+                this.contractidField = value;
+            }
+        }
+
+        [System.Xml.Serialization.XmlElementAttribute("atb-usage-total", DataType="nonNegativeInteger")]
+        public string atbusagetotal {
+            get {
+                return this.atbusagetotalField;
+            }
+            set {
+                this.atbusagetotalField = value;
+            }
+        }
+    }
+}

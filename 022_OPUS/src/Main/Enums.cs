@@ -1,0 +1,274 @@
+using System;
+
+namespace OPUS.Main
+{
+    /// <summary>
+    /// Values after NotSet are implicit, so each member's number is its position; inserting or
+    /// reordering shifts every later value.
+    /// </summary>
+    public enum EntityGroup
+    {
+        NotSet = 0,
+        Patient,
+        Business,
+        Enterprise,
+        Employee,
+        Computer,
+        Room,
+        AppointmentBook,
+        OpusModules,
+        ThirdPartyModules,
+        Economy,
+        DentalRecord,
+        Application,
+        Announcement,
+        ArchiveListing,
+        Reports,
+        License,
+        University,
+        MessageCentral,
+        AccessSystem,
+        PRIVILIX,
+        V8Dashboard
+    }
+
+    public enum ExternalServiceValidFor: short
+    {
+        Database = 0,
+        Business = 1,
+        Employee = 2,
+        User = 3,
+    }
+
+    /// <summary>
+    /// Country editions take one bit each so they can be combined; InternalNorway 0x6 is Internal
+    /// 0x2 plus Norway 0x4.
+    /// </summary>
+    [Serializable]
+    [Flags]
+    public enum OpusBuild
+    {
+        None = 0x0,
+        Default = 0x1,
+        Internal = 0x2,
+        Norway = 0x0004,
+        InternalNorway = 0x0006,
+        Sweden = 0x0008,
+        /// <summary>
+        /// InternalSweden 0xA is Internal 0x2 plus Sweden 0x8.
+        /// </summary>
+        InternalSweden = 0x000A,
+        Denmark = 0x0010,
+        Finland = 0x0020,
+        Iceland = 0x0040,
+        /// <summary>
+        /// General 0x7FFF sets the low fifteen bits, so it includes every edition defined here.
+        /// </summary>
+        General = 0x7FFF
+    }
+
+    /// <summary>
+    /// Values match OpusBuild so a country converts to a build flag by cast, but this enum has no
+    /// Flags attribute and no Internal member.
+    /// </summary>
+    [Serializable]
+    public enum OpusCountry
+    {
+        None = 0x0,
+        Default = 0x1,
+        Norway = 0x0004,
+        Sweden = 0x0008,
+        Denmark = 0x0010,
+        Finland = 0x0020,
+        Iceland = 0x0040,
+        General = 0x7FFF
+    }
+
+    [Serializable]
+    public enum FileStreamSettings
+    {
+        UseStreamingFileAccess = 1,
+        AD_Username = 2,
+        AD_Password = 3
+    }
+
+    [Serializable]
+    public enum InvoicePaymReceiver
+    {
+        OpusNull = -1,
+        OpusNone = 0,
+        OpusComp = 1,
+        OpusOrg = 2
+    }
+
+    [Serializable]
+    public enum InvoiceDesignType
+    {
+        OpusNone = 0,
+        OpusDK71 = 1,
+        OpusDK75 = 2
+    }
+
+    [Serializable]
+    public enum MajorApplicationType
+    {
+        None = 0,
+        Private = 1,
+        PublicSector = 2
+    }
+
+    [Serializable]
+    [Flags]
+    public enum MinorApplicationType
+    {
+        None = 0,
+        University = 1,
+        Military = 2
+    }
+
+    [Serializable]
+    public enum OpusMembershipProviderType
+    {
+        None = 0,
+        OpusMembershipProvider = 1,
+        DomainMembershipProvider = 2
+    }
+
+    [Serializable]
+    public enum OpusModules
+    {
+        Main = 0,
+        Dental = 1,
+        DentalOrtho = 2,
+        DentalSurgeon = 3,
+        Scheduler = 4,
+        Tannlegevakten = 5,
+        SMS = 6,
+        Announcement = 7,
+        SearchMaster = 8,
+        OCR = 9,
+        CTakt = 10
+        
+    }
+
+    /// <summary>
+    /// Powers of two so modules can be combined; Dental plus Scheduler is 5.
+    /// </summary>
+    [Serializable]
+    [Flags]
+    public enum OpusModulesKASTAS
+    {
+        None = 0,
+        Dental = 1,
+        DentalOrtho = 2,
+        Scheduler = 4
+    }
+
+    public enum OpusWindowType
+    {
+        None = 0,
+        SePaymentSpec = 1
+    }
+
+    public enum PermissionType
+    {
+        None = 0,
+        UserGroup_R_FC = 1,
+        UserGroup_Yes = 2,
+        UserGroup_Own_All = 3,
+        Application_Yes = 4,
+        UPEmployee_Yes = 5,
+        UserGroup_R_C_M_D = 6,
+        UserGroup_C_M_D = 7,
+        UPBusiness_Yes = 8,
+        UserGroup_Own_District_All = 9
+    }
+
+    public enum PermissionOwnerType
+    {
+        NotSet = 0,
+        Application = 1,
+        UserGroup = 2,
+        Business = 3,
+        Employee = 4,
+        Enterprise = 5,
+        UPApplication = 6,
+        UPBusiness = 7,
+        UPEmployee = 8
+    }
+
+    /// <summary>
+    /// Each right is one bit and rights combine with bitwise OR, so new members need an unused
+    /// power of two.
+    /// </summary>
+    [Flags]
+    public enum Permission: short
+    {
+        NotSet = 0,
+        Read = 1,
+        Create = 2,
+        Modify = 4,
+        Delete = 8,
+        View = 16,
+        Yes = 32,
+        
+        Own = 64,
+        All = 128,
+        FullControl = 256,
+
+        /// <summary>
+        /// District is declared below this member but still counts, since enum members may refer to
+        /// later ones; the sum is 1023, all ten bits.
+        /// </summary>
+        TotalState = Read + Create + Modify + Delete + View + Yes + Own + All + FullControl + District,        
+        
+        
+        District = 512
+    }
+
+    [Serializable]
+    public enum LicenseType : int
+    {
+        Normal = 0,
+        Userbin = 1,
+        Superbin = 2
+    }
+
+    [Serializable]
+    public enum OpusReportType
+    {
+        rptDefault = 0,
+        rptInvoice = 1,
+        rptNoticeCard = 2,
+        rptDentalRecordLabel = 3,
+        rptSign = 4,
+        rptPrescription = 5,
+        rptSIGatheredInvoice = 6,
+        rptAppointmentCard = 7,
+        rptSIInvoice = 8
+    }
+
+    public enum PivotDataSourceType
+    {
+        None = 0,
+        DatabaseView = 1,
+        ExternalDBFile = 2
+    }
+
+    public enum PivotReportParameterType
+    {
+        None = 0,
+        General = 1
+    }
+
+    [Serializable]
+    public struct RowStyle
+    {
+        public int VisiblePosition;
+        public int ColumnWidth;
+        public string HeaderText;
+        public string DataField;
+        public string Format;
+        public float Width;
+    }
+}

@@ -1,0 +1,154 @@
+using System;
+
+namespace OPUS.Main
+{
+    [Serializable]
+    public enum SMS_HandleSMSReminder
+    {
+        WantsSMS = 0,
+        Mobile = 1,
+        NoSMS = 2
+    }
+
+    [Serializable]
+    public enum SMS_Mode : short
+    {
+        None = 0,
+        Automatic = 1,
+        Paused = 2,
+        Manual = 3
+    }
+
+    [Serializable]
+    public enum SMS_Patient
+    {
+        All = 0,
+        Active = 1,
+        IsPatient = 2,
+        NoPatient = 3
+    }
+
+    [Serializable]
+    public enum SMS_ReadByUser
+    {
+        /// <summary>
+        /// -1 is a filter value meaning no restriction, not a stored state; the same holds for All
+        /// in the other SMS enums.
+        /// </summary>
+        All = -1,
+        NotRead = 0,
+        Read = 1
+    }
+
+    [Serializable]
+    public enum SMS_ReplyStatus : short
+    {
+        All = -1,
+        NoStatus = 0,
+        FollowUp = 1
+    }
+
+    [Serializable]
+    public enum SMS_RequireReply
+    {
+        None = -1,
+        No = 0,
+        Yes = 1
+    }
+
+    [Serializable]
+    public enum SMS_Result
+    {
+        Failure = 0,
+        Success = 1
+    }
+
+    [Serializable]
+    public enum SMS_SendWhen
+    {
+        Directly = 0,
+        DayBefore = 1
+    }
+
+    [Serializable]
+    public enum SMS_SetUpMessageEnum
+    {
+        No = 0,
+        OpenWithoutSave = 1,
+        OpenSave = 2,
+        SendDirectly = 3
+    }
+
+    [Serializable]
+    public enum SMS_State : short
+    {
+        Inactive = 0,
+        Active = 1
+    }
+
+    /// <summary>
+    /// Base states are single bits; composite values add bits, e.g. CancelledAndSent 18 is
+    /// Cancelled 16 plus Sent 2.
+    /// </summary>
+    [Serializable]
+    public enum SMS_Status
+    {
+        All = -1,
+        NoStatus = 0,
+        Scheduled = 1,
+        Sent = 2,
+        Answered = 4,
+        Failed = 8,
+        Cancelled = 16,
+        CancelledAndScheduled = 17,
+        CancelledAndSent = 18,
+        CancelledAndAnswered = 20,
+        Retries = 32,
+        Expired = 64,
+        /// <summary>
+        /// SentThenCancelled 65 and AnsweredThenCancelled 66 are Expired 64 plus 1 and 2, and
+        /// SendError 70 is 64 plus 6, so bit tests on these values match more than their names
+        /// suggest.
+        /// </summary>
+        SentThenCancelled = 65,
+        AnsweredThenCancelled = 66,
+        SendError = 70,
+        Rescheduled = 128,
+        /// <summary>
+        /// Rescheduled 128 plus Scheduled 1 is 129; the pattern continues for Sent and Answered.
+        /// </summary>
+        RescheduledAndScheduled = 129,
+        RescheduledAndSent = 130,
+        RescheduledAndAnswered = 132,
+        ErrorInProcess = 256
+    }
+
+    /// <summary>
+    /// Values skip 4, 6 and 8, so they cannot be used as contiguous indexes.
+    /// </summary>
+    [Serializable]
+    public enum SMS_Type
+    {
+        All = -1,
+        General = 0,
+        Reminder1 = 1,
+        Reminder2 = 2,
+        Reminder3 = 3,
+        POST_Booking = 5,
+        Booking = 7,
+        Recall = 9,
+        CancellationConfirmation = 10,
+        BookingConfirmation = 11,
+        SalesOffer = 12,
+        PaymentInfo = 13,
+        MarketingInformation = 14,
+        MultipleAppointmentsReminder = 15
+    }
+
+    [Serializable]
+    public enum SMS_UseOf
+    {
+        No = 0,
+        Yes = 1
+    }
+}

@@ -1,0 +1,43 @@
+namespace OPUS.Main
+{
+    /// <summary>
+    /// Powers of two so corrections can be combined; Correction1 and Correction3 together are 5.
+    /// </summary>
+    public enum SeClaimCorrectionType
+    {
+        None = 0,
+        Correction1 = 1,
+        Correction2 = 2,
+        Correction3 = 4
+    }
+
+    public enum SeClaimMessageType
+    {
+        None = 0,
+        Claim = 1,
+        CorrectionCase = 2,
+        ReverseClaim = 3,
+        Reversed = 4,
+        AfterCheck = 5,
+        ClaimSTB = 6
+    }
+
+    /// <summary>
+    /// Groups are spaced by 100, leaving room for values inside each group.
+    /// </summary>
+    public enum SeTVR2008Groups
+    {
+        US = 100,
+
+        SjukdomForebygg = 200,
+        SjukdomBehandlande = 300,
+
+        Kirurgi = 400,
+        Rotbehandling = 500,
+
+        Bettfysiologiska = 600,
+        Reparativa = 700,
+        Protetik = 800,
+        Tandreglering = 900
+    }
+}

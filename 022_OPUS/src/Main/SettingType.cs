@@ -1,0 +1,27 @@
+using System;
+
+namespace OPUS.Main
+{
+    /// <summary>
+    /// Values are sparse and persisted as numbers, so a new scope needs an unused number and
+    /// existing ones must not change.
+    /// </summary>
+    [Serializable]
+    public enum SettingType
+    {
+        None = 0,
+        Application = 1,
+        User = 5,
+        GroupEconomic = 10,
+        Employee = 11,
+        Team = 12,
+        Business = 13,
+        Enterprise = 14,
+        EmployeeBusiness = 15,
+        GroupLocation = 20,
+        Computer = 21,
+        Room = 22,
+        Office = 23,
+        UserComputer = 25
+    }
+}

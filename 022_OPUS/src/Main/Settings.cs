@@ -1,0 +1,302 @@
+using System;
+
+namespace OPUS.Main
+{
+    [Serializable]
+    public enum GeneralGUISettings
+    {
+        None = 0,
+        ShowCboEmployeeWithColours = 1,
+        GradientBackgrounds = 2
+    }
+
+    [Serializable]
+    public enum HELFOLinkSettings
+    {
+        SelectedSystem = 0
+    }
+
+    public enum InsuranceSystemType
+    {
+        None = 0,
+        SeTVR98 = 1,
+        SeTVR99 = 2,
+        /// <summary>
+        /// This value is 200807 rather than the next number, so do not treat the values as a
+        /// continuous range.
+        /// </summary>
+        SeTVR200807 = 200807
+    }
+
+    [Serializable]
+    public enum OtherSettings
+    {
+        None = 0,
+        ShowAgePatient = 1,
+        WordprocessorPath = 2,
+        AutomaticCenturyPatient = 3,
+        ShowVATRecordTexts = 4,
+        UseStrongPassword = 5,
+        StrongPasswordExpiresMonth = 6,
+        UseStrongPasswordExpires = 7,
+        UseInactiveUserExpires = 8,
+        InactiveUserExpiresMinutes = 9,
+        ListEconomyShowNamesInPrintout = 10,
+        ListEconomyShowGridLinesInPrintout = 11,
+        ListEconomyShowAddressInPrintout = 12,
+        AccountingTransFileFolder = 13,
+        AccountingProgramPath = 14,
+        WarningSSN = 15,
+        AccountingHistoryPath = 16,
+        AccountingFileExportFolder = 17,
+        PopupRememberNotesOnAllPatients = 18,
+        HideInactiveUsersFromList = 19,
+        PrintPatientInvoice = 20,
+        UseSpecializedReferencePrice = 21,
+        UseMaxFailedLogins = 22,
+        MaxFailedLogins = 23,
+        UseShortestPeriodPasswordChange = 24,
+        ShortestPeriodPasswordChange = 25,
+        UsePKILogin = 26,
+        LastJournalRowSentToSkapa = 27,
+        RemittanceShownColumns = 28,
+        frm_StatusSokShownColumns = 29,
+        NextTimeToRunAutomaticAgressoExport = 30,
+        frmEconomicScedularStatisticsShownColumns = 31,
+        FormAppointmentsShownColumns = 32,
+        ShowPatientNoAndSSNInXRaysettingsForSidexis = 33,
+        UseCustomerNoWhenFullSSNIsMissingInConnectionToSidexis = 34,
+        PendingEmployeeInfoUpdateToFM = 35,
+        UseLocalSettingsWhenRemoteControlling = 36,
+        NextTimeToRunAutomaticEcoExport = 37,
+        V8CellphoneShowSpaces = 38,
+        OptinStartupDate = 39,
+        OptinInvoiceDateInsteadOfDueDate = 40,
+        /// <summary>
+        /// From here on values are implicit and continue from 40, so V8BankIDLogin is 41; insert
+        /// new members only at the end.
+        /// </summary>
+        V8BankIDLogin,
+        V8UseSMSAuthentication,
+        V8SMSAuthenticationMessageLength,
+        V8SMSAuthenticationResendSmsCodeTimes,
+        frmPaymentViewSettings,
+        frmDentalRecordSettings
+    }
+
+    [Serializable]
+    public enum ParodSettings
+    {
+        None = 0,
+        ParodSuppuration = 1,
+        ParodSubCalculus = 2,
+        ParodSupraCalculus = 3,
+        ParodShowButtonPress = 4,
+        ParodShowDifference = 5,
+        ParodShowRed = 6,
+        ParodShowValue = 7,
+        ParodShowOneJaw = 8,
+        ParodShowVisualDropsOfBlood = 9,
+
+        ParodAutomaticHalf = 10,
+        ParodDB = 11,
+        ParodB = 12,
+        ParodMB = 13,
+        ParodDL = 14,
+        ParodL = 15,
+        ParodML = 16,
+        ParodPlaque = 17,
+        ParodBleeding = 18,
+        ParodRet = 19,
+        ParodMob = 20,
+        ParodInv = 21,
+        ParodAdvInv = 22,
+        ParodPLIGI = 23,
+        ParodVoxit = 24,
+        ParodScalestart = 25,
+        ParodRegisterSurface = 26,
+        ParodRegisterMethod = 27,
+        ParodNumbersChartBackColour = 28,
+        ParodNumbersChartBackColourCells = 29,
+        ParodNumbersChartTextColour = 30,
+        ParodBarChartBackColour = 31,
+        ParodBarChartBackColourCells = 32,
+        ParodBarChartTextColour = 33,
+        ParodToothHistoryBackColour = 34,
+        ParodToothHistoryBackColourCells = 35,
+        ParodToothHistoryTextColour = 36,
+        ParodVisDialog = 37,
+        ParodPreDefShow = 38
+    }
+
+    [Serializable]
+    public enum PlannerSettings
+    {
+        None = 0,
+        StartTime = 1,
+        EndTime = 2,
+        ShowNumberOfDays = 3,
+        LastPlanner = 4,
+        BookingFontBold = 5,
+        BookingFontItalic = 6,
+        BookingFontName = 7,
+        BookingFontSize = 8,
+        DisplayPatientNumberInBooking = 9,
+        DisplayDateOfBirthInBooking = 10,
+        DisplayEmployeeNumberInBooking = 11,
+        DisplayOrderOfPatientNameInBooking = 12,
+        DisplayOrderOfPatientNumberInBooking = 13,
+        DisplayOrderOfDateOfBirthInBooking = 14,
+        DisplayOrderOfEmployeeNumberInBooking = 15,
+        RecordEntryForMovedAppmt = 16,
+        RecordFeeWhenMovingAppmt = 17,
+        ShowMovedAppmt = 18,
+        ShowOralHealthGroupColours = 19,
+        WarningIfAppmtIsOutsideOfPresentView = 20,
+        MaxNoOfPatientAtSameAppmt = 21,
+        AppBackgroundColour = 22,
+        BookingShowPrideAndOtherBookings = 23,
+        BookingShowTreatments = 24,
+        WorkingHourAcceptRecall = 25,
+        DaysToDisplayOnWeekButton = 26,
+        ActivateProvider = 27,
+        AutomaticallyActivate = 28,
+        DisplayTimeline = 29,
+        MaxNoOfBookingsToProvider = 30,
+        ShowWeekButton = 31,
+        ShowPersonalBookings = 32,
+        ShowIcons = 33,
+        AddToWaitinglistAtCancel = 34,
+        GreyMark = 35,
+        TodaysPatients = 36,
+        UpdateSchedulerWhenActivated = 37,
+        ShowOnlyPersonalAppointmentTexts = 38,
+        Callcenterfunction = 39,
+        AutomaticallyUpdateScheduler = 40,
+        AutomaticallyUpdateSchedulerInterval = 41,
+        WebBookingUseLastCancellation = 42,
+        WebBookingLastCancellation = 43,
+        WebBookingUsePreBlockDefaultLength = 44,
+        WebBookingPreBlockDefaultLength = 45,
+        PlannerEmployeePrintingDate = 46,
+        /// <summary>
+        /// V8Setting47 is implicit and equals 47 because it follows 46, which keeps
+        /// DisplayClinicInBooking at 48 without a clash.
+        /// </summary>
+        V8Setting47,
+        DisplayClinicInBooking = 48
+    }
+
+    [Serializable]
+    public enum PrintInfoProperty
+    {
+        None = 0,
+        CompanyName = 1,
+        Address1 = 2,
+        Address2 = 3,
+        City = 4,
+        Phone = 5,
+        OrgNo = 6,
+        RegisteredOffice = 7,
+        Email = 8
+    }
+
+    /// <summary>
+    /// Only the first value is explicit, so CardAlways is 1 and CommunicationTemplate is 8; the
+    /// order fixes the stored numbers.
+    /// </summary>
+    [Serializable]
+    public enum PrintRecallSettings
+    {
+        CheckRecallSetting = 0,
+        CardAlways,
+        SMSAlways,
+        EmailAlways,
+        SMS2DeliveryFailed,
+        SMS3DeliveryFailed,
+        Email2DeliveryFailed,
+        Email3DeliveryFailed,
+        CommunicationTemplate
+    }
+
+    [Serializable]
+    public enum RecordSettings
+    {
+        None = 0,
+        AlertActiveProvider = 1,
+        AlertDiagnose = 2,
+        AlertHelse = 3,
+        AlertRev = 4,
+        Auto0 = 5,
+        Auto1 = 6,
+        Auto2 = 7,
+        Auto3 = 8,
+        AutomatiskHygiene = 9,
+        AutoReg = 10,
+        AutoRowHeight = 11,
+        DKShowCols = 12,
+        EgenKlinikk = 13,
+        ExpandGrid = 14,
+        GradertKariesModus = 15,
+        ICD10Diag = 16,
+        NotAllowsPassThrough = 17,
+        PrescrCompInfo = 18,
+        ShowPerio = 19,
+        ShowTeethNumbers = 20,
+        SimpleMolars = 21,
+        SpesialistModus = 22,
+        Traume = 23,
+        TVRPrintOut = 24,
+        UseNewGraphics = 25,
+        AutoUpdateFromSIO = 26,
+        CompareWithSIOAndSuggest = 27,
+        CreateTooths = 28,
+        EpicrisisPrintOut = 29,
+        AutoInStatus = 30,
+        UseNewGraphicCalculation = 31,
+        ISSjukraName = 32,
+        ISSjukraPass = 33,
+        SoskenModerasjon = 34,
+        AlertXray = 35,
+        AlertXrayNumberOfWeeks = 36,
+        PrintInvoice = 37,
+        SeShowCols = 38,
+        V8ShowHideFilters = 39
+
+    }
+
+    /// <summary>
+    /// Values are column positions starting at 0, matching the order of the column list.
+    /// </summary>
+    public enum RemittanceViewColumns
+    {
+        Status = 0,
+        HeadGroup = 1,
+        SubGroup1 = 2,
+        SubGroup2 = 3,
+        FreeText = 4,
+        QueueDate = 5
+    }
+
+    /// <summary>
+    /// Column indexes start at 0; reordering members changes which stored column each index means.
+    /// </summary>
+    public enum Frm_StatusSokViewColumns
+    {
+        Navn = 0,
+        FDato = 1,
+        Status2 = 2,
+        RegDato = 3,
+        WkrGroupName = 4,
+        BehNavn = 5,
+        AnsNavn = 6,
+        HGrp = 7,
+        UGrp = 8,
+        UGrp2 = 9,
+        UGrp3 = 10,
+        QueueDate = 11,
+        Agreement = 12,
+        NDato = 13
+    }
+
+}

@@ -1,0 +1,20 @@
+using System;
+
+namespace OPUS.Main
+{
+    /// <summary>
+    /// Backed by short, so a cast from int needs a range check; there is no zero member.
+    /// </summary>
+    [Serializable]
+    public enum eBookingStatus : short
+    {
+        Active = 1,
+        Absentee = 2,
+        Cancelled = 3,
+        MovedPatient = 4,
+        MovedClinic = 5,
+        MovedQS = 6,
+        DeletedBySchedular = 7,
+        ActiveWithHistory = 8
+    }
+}

@@ -1,0 +1,14 @@
+using System;
+
+namespace OPUS.Main
+{
+    /// <summary>
+    /// No zero member, so default(eGuardianType) is not One or Two.
+    /// </summary>
+    [Serializable]
+    public enum eGuardianType
+    {
+        One = 1,
+        Two = 2
+    }
+}

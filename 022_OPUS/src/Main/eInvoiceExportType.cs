@@ -1,0 +1,15 @@
+using System;
+
+namespace OPUS.Main
+{   
+	/// <summary>
+	/// Starts at 1, so default(eInvoiceExportType) matches no member.
+	/// </summary>
+	[Serializable]     
+	public enum eInvoiceExportType
+	{ 
+		ProductID = 1, 
+		PriceCode = 2, 
+		Taxa = 3 
+	};
+}

@@ -1,0 +1,830 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Data.SqlClient;
+using System.Net;
+using System.Runtime.Serialization.Formatters.Binary;
+using System.Xml.Serialization;
+using RALLAVIK.BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Tanden;
+using RALLAVIK.DataAccess.Dental.TandenV3;
+
+using RALLAVIK.General;
+using RALLAVIK.Main;
+
+using System.IO;
+
+namespace RALLAVIK.DataAccess.Dental
+{
+    public partial class TandenFacade:Base
+    {
+
+        /// <summary>
+        /// Collects all messages for a speceific Organization from FK and store them in a dataset
+        /// </summary>
+        /// <param name="businessID">Organized ID for the caller</param>
+        /// <param name="organizationNo">OrganizationsNumber, converted to the right format</param>
+        /// <param name="clinicID">The current clinic's ID</param>
+        /// <param name="requestID">A reference to the message's ID found in the response</param>
+        /// <returns>The result of the fetched message</returns>
+        public virtual RALLAVIK.Main.FKResponseResultType TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNo, string clinicID, Guid requestID, bool saveToDB)
+        {
+            // The DataSet is replaced by an empty schema clone once inside the try; this instance
+            // is never used.
+            DataSet dsMessage = new DataSet();
+
+            // Each call builds its own SOAP client; the client certificate for the business is
+            // attached before any request is sent.
+            TandenService ws = new TandenService(this.UrlEndpoint, WSCriticalTimeout);
+
+            GetMessageResponseType getMessageResponseType1 = null;
+            DataRow erm;
+            MemoryStream xmlMessageInMemory;
+
+            TandenModifier fm = new TandenModifier();
+            TandenFetcher ft = new TandenFetcher();
+            fm.LoginInfo = LoginInfo;
+            ft.LoginInfo = LoginInfo;
+
+            GetMessageRequestType getMessageType = new GetMessageRequestType();
+
+            // The certificate is looked up by business ID, so a failure here happens outside the
+            // try and is not wrapped.
+            ws.ClientCertificates.Add(GetTandenCertificate_V3(businessID));
+
+            // Default to OK, inverted event results causes handler.cs to show a messagebox
+            RALLAVIK.Main.FKResponseResultType response = RALLAVIK.Main.FKResponseResultType.OK;
+
+            try
+            {
+                // A fresh request ID is generated per fetch; the ID of the message being asked for
+                // travels separately in messagerequestid.
+                getMessageType.requestid = System.Guid.NewGuid().ToString();
+                getMessageType.productname = _productname;
+                getMessageType.versionnumber = _productVersion;
+                // Dashes and spaces are stripped from the organization number, so "556677-8899" is
+                // sent as "5566778899".
+                getMessageType.organizationnumber = organizationNo.Replace("-", "");
+                getMessageType.organizationnumber = getMessageType.organizationnumber.Replace(" ", "");
+                getMessageType.clinicid = clinicID.Replace(" ", "");
+                getMessageType.vendorname = _vendorname;
+                getMessageType.userid = strUserSSN.Replace("-", "");
+                getMessageType.shsinvokedinterface = RequestTypeShsinvokedinterface.GetMessage.ToString();
+                getMessageType.messagerequestid = requestID.ToString();
+
+               // Just to get the table for storing response to the database
+               dsMessage = ft.GetUnhandeledMessagesByBusinessID_V3(-1, Main.FKResoponseType.None).Clone(); 
+               getMessageResponseType1 = ws.FKTVGetMessage(getMessageType);
+
+               // An empty queue maps to None rather than OK, which lets the caller stop polling.
+               if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.QueueEmptyResponseType))
+               {// Queue Empty - all the work is handled
+                   response = RALLAVIK.Main.FKResponseResultType.None;
+               }
+               else
+               {
+                   // Responses whose outer request ID is the empty GUID are not stored and the
+                   // result stays OK.
+                   if ((getMessageResponseType1.requestid != System.Guid.Empty.ToString()))
+                   {
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType))
+                       {  // An error occured at request
+                          XmlSerializer serializerErrorResponse = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType));
+                       }
+                       else
+                       { //Should be the only other
+                          XmlSerializer serializerGetMessageResponse = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType));
+                       }
+
+                       // The row is created from the cloned schema, so the column names below must
+                       // match SeFKResponseMessage.
+                       erm = dsMessage.Tables["SeFKResponseMessage"].NewRow();
+
+                       //Store it in the database
+                       xmlMessageInMemory = new MemoryStream();
+                       BinaryFormatter binFormatter = new BinaryFormatter();
+                       // The whole response object is stored as a binary-serialized blob, so
+                       // reading it back needs the same response types.
+                       binFormatter.Serialize(xmlMessageInMemory, getMessageResponseType1);
+
+                       // The inner item's request ID becomes the row key; an empty GUID gets a new
+                       // random key so the row can still be inserted.
+                       if (getMessageResponseType1.Item.requestid != System.Guid.Empty.ToString())
+                           erm["SeFKResponseMessageGUID"] = new Guid(getMessageResponseType1.Item.requestid);
+                       else
+                           erm["SeFKResponseMessageGUID"] = Guid.NewGuid();
+
+                       erm["XMLMessage"] = xmlMessageInMemory.ToArray();
+                       xmlMessageInMemory.Close();
+
+                       // The type checks are independent ifs, not else-ifs; an item type that
+                       // matches none leaves ResponseType unset.
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ClaimResponseType) || getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type) || getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse2Type))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.Claim;
+                           // Only claim responses can change the returned result; every other
+                           // stored type returns OK.
+                           response = GetSubmitClaimResponseType(getMessageResponseType1);
+                       }//We have a claim
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type) || getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.PreAssessmentClaim; 
+                       }//We have a pre-assessed claim
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponseType) || getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponse3Type))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.Login;
+                       }//We have a login
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.Bitfile;
+                       }//We have a bitfile
+
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.Error;
+                       }//We have an error message which is not normal error message you get
+
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.TestRoundTripResponseType))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.Test;
+                       }//We have a test round trip
+
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ReverseClaimResponseType))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.ReverseClaim;
+                       }
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ReverseClaimResponse2Type))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.ReverseClaim2;
+                       }
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SendAttachmentResponse2Type))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.AttachmentReceipt;
+                       }
+                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentSTBResponse3Type))
+                       {
+                           erm["ResponseType"] = (short)FKResoponseType.PreAssessmentClaimAmount;
+                       }
+
+                       erm["Business_ID"] = businessID;
+                       erm["ReceivedTime"] = DateTime.Now;   //Timestamp
+                       // New messages are stored as unhandled so they are picked up by later
+                       // processing.
+                       erm["Handled"] = 0;
+
+                       dsMessage.Tables["SeFKResponseMessage"].Rows.Add(erm);                      
+
+                       // The non-short-circuit & evaluates both sides; with saveToDB false the row
+                       // is built but discarded.
+                       if (dsMessage.HasChanges() & saveToDB)
+                       {
+                           fm.SaveFKResponseMessage_V3(dsMessage);
+                       }
+
+                   }
+               }//No messages for the caller
+                return response;
+            }
+            catch (Exception ex)
+            { // Some error
+                // The exception objects built here are never thrown; the original exception is
+                // rethrown with its stack trace reset.
+                if (ex.GetType() == typeof(System.Net.WebException))
+                {
+                    RallavikException ope = new RallavikException("An error occured while trying to access the network", RallavikExceptionType.ServerGeneral, ex);
+                }
+                else if (ex.GetType() == typeof(System.Web.Services.Protocols.SoapException))
+                {
+                    RallavikException ope = new RallavikException("The data sent to FK, are not formatted correctly", RallavikExceptionType.ServerGeneral, ex);
+                }
+                else if (ex.GetType() == typeof(RallavikException))
+                {
+                    RallavikException ope = (RallavikException)ex;
+                }
+                else
+                {
+                    RallavikException ope = new RallavikException(ex.Message, RallavikExceptionType.ServerGeneral, ex);
+                }
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Maps a claim response to the result shown to the user; anything unrecognised counts as
+        /// OK.
+        /// </summary>
+        private RALLAVIK.Main.FKResponseResultType GetSubmitClaimResponseType(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType response)
+        {
+            Main.FKResponseResultType submitClaimResult = Main.FKResponseResultType.OK;
+            if (response.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType))
+            {
+                RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType submitClaimErrorResponse = response.Item as RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType;
+                // Only the first error's code is checked; code "002" is treated as a technical
+                // block rather than a rejection.
+                if (submitClaimErrorResponse.error[0].errorcode == "002")  // Teknisk spärr.
+                    submitClaimResult = Main.FKResponseResultType.TechnicalError;
+                else
+                    submitClaimResult = Main.FKResponseResultType.NotOk;
+            }
+            else if (response.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ClaimResponseType))
+            {
+                RALLAVIK.DataAccess.Dental.TandenV3.ClaimResponseType submitClaimResponse = response.Item as RALLAVIK.DataAccess.Dental.TandenV3.ClaimResponseType;
+                // Any failed reimbursement entry marks the whole claim as not OK.
+                if (submitClaimResponse.failedreimbursement.Length > 0)
+                    submitClaimResult = Main.FKResponseResultType.NotOk;
+            }
+            else if (response.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type))
+            {
+                RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type submitClaimResponse = response.Item as RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type;
+                // Status D maps to NotOk and M to ManualHandling; every other status stays OK.
+                if (submitClaimResponse.claimstatus == ClaimStatusType.D)
+                    submitClaimResult = Main.FKResponseResultType.NotOk;
+                else if (submitClaimResponse.claimstatus == ClaimStatusType.M)
+                    submitClaimResult = Main.FKResponseResultType.ManualHandling;
+            }
+            return submitClaimResult;
+        }
+
+      
+
+
+
+        /// <summary>
+        /// Starts the process on submitting a contract to Tanden
+        /// </summary>
+        /// <param name="contractRow">Teeth count, Contract diagnose, SSN</param>
+        /// <param name="diagnosisList">The dental diagnoses list</param>
+        /// <param name="strUserSSN">patient´s personal id number</param>
+        /// <param name="businessID">Organization ID</param>
+        public virtual Guid TandenSubmitDentalcareContract_V3(DataRow contractRow, List<string> diagnosisList, string strUserSSN, int businessID,
+            string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            RallavikException ope = null;
+            RALLAVIK.DataAccess.Dental.TandenV3.ResponseType result = null;
+            TandenModifier fm = new TandenModifier();
+
+            try
+            {
+                string orgNo = Functions.NotDBNullString(contractRow["OrganizationNumber"]);
+                string patientNo = strUserSSN;
+                int clinicID = Functions.NotDBNullInt(contractRow["ClinicID"]);
+
+                // Invalid organization, patient or clinic data ends the call with Guid.Empty
+                // instead of throwing.
+                if (!VerifyData_V3(orgNo, patientNo, clinicID.ToString(), "193801033907")) // Fake organization number if tanden system is down..
+                    return Guid.Empty;
+
+                RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type dentalcareContractType = new RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type();
+                RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDefinition2Type dentalcareContract = new RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDefinition2Type();
+                RALLAVIK.DataAccess.Dental.TandenV3.ATBUsageType atbUsage = new RALLAVIK.DataAccess.Dental.TandenV3.ATBUsageType();
+                TandenService ws = new TandenService(this.UrlEndpoint, WSCriticalTimeout);
+                ws.ClientCertificates.Add(GetTandenCertificate_V3(businessID));
+
+                // Adding land variables for patients who are temporary residence or who have chosen not to display the patient's personal number
+                RALLAVIK.DataAccess.Dental.TandenV3.ItemChoiceType8 itemChoiceType = RALLAVIK.DataAccess.Dental.TandenV3.ItemChoiceType8.socialsecuritynumber;
+                // The patient identity may be a personal number or another identifier;
+                // itemChoiceType is set by ref to say which one it is.
+                string patientIdentity = GetPatientIdentity_V3((int)contractRow["PatientActor_ID"], ref itemChoiceType, country, displayedPersonalNo, euCertificate, passportNo);
+
+                // A contract without a RequestID is not submitted and returns Guid.Empty.
+                if (contractRow["RequestID"] == DBNull.Value)
+                    return Guid.Empty;
+
+                dentalcareContractType.requestid = contractRow["RequestID"].ToString(); 
+                dentalcareContractType.productname = _productname;
+                dentalcareContractType.versionnumber = _productVersion;
+                dentalcareContractType.organizationnumber = contractRow["OrganizationNumber"].ToString().Replace("-", "");
+                dentalcareContractType.organizationnumber = dentalcareContractType.organizationnumber.Replace(" ", "");
+                dentalcareContractType.clinicid = contractRow["ClinicID"].ToString();
+                dentalcareContractType.vendorname = _vendorname;
+                dentalcareContractType.userid = strUserSSN.Replace("-", "");  //Denna hämtas från databasen (SeActor.SSN)
+                dentalcareContractType.shsinvokedinterface = RALLAVIK.DataAccess.Dental.TandenV3.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
+                dentalcareContractType.Item = patientIdentity;
+                dentalcareContractType.ItemElementName = itemChoiceType;
+                // The external ID carries the local contract message ID so the reply can be
+                // matched back to it.
+                dentalcareContractType.externalid = contractRow["SeDentalCareContractMessageID"].ToString();  // The contract ID on our system
+
+
+
+                // The STB cause is sent only when it parses to a positive number; 0 or DBNull
+                // leaves it out.
+                if (Functions.NotDBNullInt(contractRow["STBCause"]) > 0)
+                    dentalcareContractType.stbcause = contractRow["STBCause"].ToString();
+
+                // These direct casts throw if the row holds DBNull for either date.
+                dentalcareContract.startdate = (DateTime)contractRow["StartDate"];
+                dentalcareContract.enddate = (DateTime)contractRow["EndDate"];
+
+                // ATB usage is sent only for positive demand; a demand of 2.6 is sent as "2"
+                // because Decimal.ToInt32 truncates.
+                if (Functions.NotDBNullDecimal(contractRow["ATBDemand"]) > 0)
+                {
+                    atbUsage.atbusagecount = Decimal.ToInt32(Functions.NotDBNullDecimal(contractRow["ATBDemand"])).ToString();
+                    atbUsage.teethcount = contractRow["TeethCount"].ToString();
+                    atbUsage.untreatedteethcount = contractRow["UntreatedTeethCount"].ToString();
+                    dentalcareContractType.atbusage = atbUsage;
+                }
+
+                // Convert.ToInt32 rounds half to even, so a price of 1250.5 is sent as "1250" and
+                // 1251.5 as "1252".
+                dentalcareContract.price = Convert.ToInt32((decimal)contractRow["ContractPrice"]).ToString();
+                dentalcareContract.diagnosis = new string[diagnosisList.Count];
+                for (int i = 0; i < diagnosisList.Count; i++)
+                    dentalcareContract.diagnosis[i] = diagnosisList[i].ToString();
+
+                dentalcareContractType.Item1 = dentalcareContract;
+
+                // Transport and SOAP failures go to the catch below; a null or error reply is
+                // recorded in ope and thrown after the try.
+                result = ws.FKTVSubscriptionDentalCarev3(dentalcareContractType);
+
+                if (result == null)
+                    ope = new RallavikException("The webservice returned null-value!", RallavikExceptionType.WebService);
+                else if (result.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType))
+                    ope = GetRallavikException_V3((RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType)result, true);
+
+            }
+            catch (Exception ex) 
+            {
+                RallavikException ope3 = null;
+                if (ex.GetType() == typeof(System.Net.WebException))
+                {
+                    ope3 = new RallavikException("An error occured while trying to access the network", RallavikExceptionType.ServerGeneral, ex);
+                }
+                else if (ex.GetType() == typeof(System.Web.Services.Protocols.SoapException))
+                {
+                    System.Web.Services.Protocols.SoapException se = (System.Web.Services.Protocols.SoapException)ex;
+                    // The SOAP fault detail text is preferred over the generic message when the
+                    // fault has one.
+                    ope3 = new RallavikException(se.Detail != null ? se.Detail.InnerText : se.Message, RallavikExceptionType.ServerGeneral, se);
+                }
+                else if (ex.GetType() == typeof(RallavikException))
+                {
+                   ope3 = (RallavikException)ex;
+                }
+                else
+                {
+                    ope3 = new RallavikException(ex.Message, RallavikExceptionType.ServerGeneral, ex);
+                }
+                throw ope3;
+            }
+
+            // Thrown outside the try so that the service error is not wrapped a second time by the
+            // catch.
+            if (ope != null)
+                throw ope;
+
+            try
+            {
+                // The contract is marked as submitted only after the service accepted it; the
+                // connection is passed by ref and not closed here.
+                SqlConnection t_conn = new SqlConnection(LoginInfo.ConnectionString);
+                t_conn.Open();
+                fm.SaveSubmittedDentalCareContract_V3(contractRow["SeDentalCareContractID"].ToString(), contractRow["SeDentalCareContractMessageID"].ToString(), ref t_conn);
+                // The returned GUID is the request ID echoed by the service, used later to fetch
+                // the matching response message.
+                return new Guid(result.requestid);
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Starts the process on renewing the patient´s dentalcare contract
+        /// </summary>
+        /// <param name="strUserSSN">For logs</param>
+        /// <returns></returns>
+        public virtual Guid TandenUpdateSubscription_V3(string strUserSSN, int businessID, string organizationNo, ref DataSet ds,
+            string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            RallavikException ope = null;
+            RALLAVIK.DataAccess.Dental.TandenV3.ResponseType result = null;
+            TandenModifier fm = new TandenModifier();
+            RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionPayment2Type subscription = null;
+
+            try
+            {
+                // An empty contract table returns Guid.Empty without calling the service.
+                if (ds.Tables["SEDentalCareContract"].Rows.Count < 1) return Guid.Empty;
+
+                RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type dentalcareContractType = new RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type();
+                subscription = new RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionPayment2Type();
+                
+                RALLAVIK.DataAccess.Dental.TandenV3.TandenService ws = new RALLAVIK.DataAccess.Dental.TandenV3.TandenService(this.UrlEndpoint, WSCriticalTimeout);
+                RALLAVIK.DataAccess.Dental.TandenV3.ATBUsageType atbusage = new RALLAVIK.DataAccess.Dental.TandenV3.ATBUsageType();
+
+                ws.ClientCertificates.Add(GetTandenCertificate_V3(businessID));
+
+                // Adding land variables for patients who are temporary residence or who have chosen not to display the patient's personal number
+                RALLAVIK.DataAccess.Dental.TandenV3.ItemChoiceType8 itemChoiceType = RALLAVIK.DataAccess.Dental.TandenV3.ItemChoiceType8.socialsecuritynumber;
+                
+                string patientregNo = "";
+
+                DataRow drContract = null;
+                // Only the first contract row is renewed; other rows are ignored.
+                drContract = ds.Tables["SEDentalCareContract"].Rows[0];
+                patientregNo = GetPatientIdentity_V3((int)drContract["PatientActor_ID"], ref itemChoiceType, country, displayedPersonalNo, euCertificate, passportNo);
+
+                dentalcareContractType.requestid = drContract["RequestID"].ToString();
+                dentalcareContractType.productname = _productname;
+                dentalcareContractType.versionnumber = _productVersion;
+                dentalcareContractType.organizationnumber = organizationNo.Replace("-", "");
+                dentalcareContractType.organizationnumber = dentalcareContractType.organizationnumber.Replace(" ", "");
+                // Column lookups in a DataTable are case-insensitive, so "CliniCID" resolves to
+                // ClinicID.
+                dentalcareContractType.clinicid = drContract["CliniCID"].ToString();
+                dentalcareContractType.vendorname = _vendorname;
+                dentalcareContractType.userid = strUserSSN.Replace("-", "");  //Denna hämtas från databasen (SeActor.SSN)
+                dentalcareContractType.shsinvokedinterface = RALLAVIK.DataAccess.Dental.TandenV3.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
+                dentalcareContractType.Item = patientregNo;
+                dentalcareContractType.ItemElementName = itemChoiceType;
+
+                // A renewal sends the existing contract ID instead of a new contract definition.
+                subscription.contractid = drContract["DentalcareContractID"].ToString();
+                dentalcareContractType.Item1 = subscription;
+
+                dentalcareContractType.externalid = drContract["SeDentalCareContractMessageID"].ToString();  // The contract ID on our system
+
+                int atbusagecount = Decimal.ToInt32(Functions.NotDBNullDecimal(drContract["ATBDemand"]));
+
+                if (atbusagecount > 0)
+                {
+                    atbusage.atbusagecount = atbusagecount.ToString();
+                    atbusage.teethcount = drContract["TeethCount"].ToString();
+                    atbusage.untreatedteethcount = drContract["UntreatedTeethCount"].ToString();
+                    dentalcareContractType.atbusage = atbusage;
+                }
+                // The STB cause is sent only when both the amount and the cause are present.
+                if (drContract["STBAmount"] != DBNull.Value && drContract["STBCause"] != DBNull.Value)
+                    dentalcareContractType.stbcause = drContract["STBCause"].ToString();
+
+                result = ws.FKTVSubscriptionDentalCarev3(dentalcareContractType);
+
+                if (result == null)
+                    ope = new RallavikException("The webservice returned null-value!", RallavikExceptionType.WebService);
+                else if (result.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType))
+                    ope = GetRallavikException_V3((RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType)result, true);
+
+            }
+            catch (Exception ex)
+            {
+                RallavikException ope3 = null;
+                if (ex.GetType() == typeof(System.Net.WebException))
+                {
+                    ope3 = new RallavikException("An error occured while trying to access the network", RallavikExceptionType.ServerGeneral, ex);
+                }
+                else if (ex.GetType() == typeof(System.Web.Services.Protocols.SoapException))
+                {
+                    System.Web.Services.Protocols.SoapException se = (System.Web.Services.Protocols.SoapException)ex;
+                    ope3 = new RallavikException(se.Detail != null ? se.Detail.InnerText : se.Message, RallavikExceptionType.ServerGeneral, se);
+                }
+                else if (ex.GetType() == typeof(RallavikException))
+                {
+                    ope3 = (RallavikException)ex;
+                }
+                else
+                {
+                    ope3 = new RallavikException(ex.Message, RallavikExceptionType.ServerGeneral, ex);
+                }
+                throw ope3;
+            }           
+ 
+            if (ope != null)
+                throw ope;
+
+            try
+            {
+                DataRow dr = ds.Tables["SEDentalCareContract"].Rows[0];
+                SqlConnection t_conn = new SqlConnection(LoginInfo.ConnectionString);
+                t_conn.Open();
+                fm.SaveSubmittedDentalCareContract_V3(dr["SeDentalCareContractID"].ToString(), dr["SeDentalCareContractMessageID"].ToString(), ref t_conn);
+                t_conn.Close(); 
+                return new Guid(result.requestid);
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Wraps the save in its own transaction. On failure it rolls back and returns the input
+        /// unchanged, without throwing.
+        /// </summary>
+        public DataSet SaveDentalCareContract_V3(DataSet dsToSave)
+        {
+            SqlTransaction t = null;
+            SqlConnection t_conn = null;
+            try
+            {
+                t_conn = new SqlConnection(LoginInfo.ConnectionString);
+                t_conn.Open();
+                t = t_conn.BeginTransaction();
+
+                DataSet ds = SaveDentalCareContract_V3(dsToSave, ref t, ref t_conn);
+
+                t.Commit();
+
+                return ds;
+
+            }
+            catch (Exception ex)
+            {
+                if (t != null)
+                    t.Rollback();
+                return dsToSave;
+            }
+        }
+
+        /// <summary>
+        /// Deletions run first, children before the parent contract, so foreign keys still hold;
+        /// inserts and updates run after the parent has been saved.
+        /// </summary>
+        public DataSet SaveDentalCareContract_V3(DataSet dsToSave, ref SqlTransaction sqlTransaction, ref SqlConnection sqlConn)
+        {
+            try
+            {
+                TandenModifier fm = new TandenModifier();
+                fm.LoginInfo = LoginInfo;
+
+                // Deleted rows are taken before the contract is updated because the update may
+                // accept them and remove them from the set.
+                DataSet dsChanges = dsToSave.GetChanges(DataRowState.Deleted);
+
+                if (dsChanges != null && dsChanges.Tables.Contains("SeDentalCareContractDiagnosis") && dsChanges.Tables["SeDentalCareContractDiagnosis"].Rows.Count > 0)
+                    dsChanges = fm.UpdateSeDentalCareContractDiagnosis_V3(sqlConn, sqlTransaction, dsChanges);
+
+                if (dsChanges != null && dsChanges.Tables.Contains("SeDentalCareContractMessage") && dsChanges.Tables["SeDentalCareContractMessage"].Rows.Count > 0)
+                    dsChanges = fm.UpdateSeDentalCareContractMessage_V3(sqlConn, sqlTransaction, dsChanges);
+             
+                if (dsToSave != null && dsToSave.Tables.Contains("SeDentalCareContract") && dsToSave.Tables["SeDentalCareContract"].Rows.Count > 0)
+                    dsToSave = fm.UpdateSeDentalCareContract_V3(sqlConn, sqlTransaction, dsToSave);
+                            
+                // Added and modified child rows are read after the parent update, so any parent
+                // keys it assigned can reach them.
+                dsChanges = dsToSave.GetChanges(DataRowState.Added | DataRowState.Modified);
+
+                if (dsChanges != null && dsChanges.Tables.Contains("SeDentalCareContractDiagnosis") && dsChanges.Tables["SeDentalCareContractDiagnosis"].Rows.Count > 0)
+                {
+                    dsChanges = fm.UpdateSeDentalCareContractDiagnosis_V3(sqlConn, sqlTransaction, dsChanges);
+                    // Merging writes the saved child rows, with their database IDs, back into the
+                    // caller's set.
+                    dsToSave.Merge(dsChanges.Tables["SeDentalCareContractDiagnosis"]);
+                }
+
+                if (dsChanges != null && dsChanges.Tables.Contains("SeDentalCareContractMessage") && dsChanges.Tables["SeDentalCareContractMessage"].Rows.Count > 0)
+                {
+                    dsChanges = fm.UpdateSeDentalCareContractMessage_V3(sqlConn, sqlTransaction, dsChanges);
+                    dsToSave.Merge(dsChanges.Tables["SeDentalCareContractMessage"]);
+                }
+
+                // All rows are marked unchanged at the end, so saving the same set again writes
+                // nothing.
+                dsToSave.AcceptChanges();
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+
+            return dsToSave;
+
+        }
+
+        /// <summary>
+        /// Copies a contract returned by the service into the local database. A null contract
+        /// clears the local one.
+        /// </summary>
+        public DataSet UpdateDentalCareContractInfo_V3(RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionShow2Type s, int patientActorID, string orgNo)
+        {
+            if (s != null)
+            {
+                List<string> diagnosis = new List<string>();
+
+                if (s.diagnosis != null)
+                {
+                    for (int i = 0; i < s.diagnosis.Length; i++)
+                        diagnosis.Add(s.diagnosis[i]);
+                }
+
+                // With no care provider the price is stored as -1 and is not parsed.
+                if (s.careproviderid == null)
+                    return UpdateDentalCareContractInfo_V3(patientActorID, null, s.contractid, orgNo, -1, s.startdate, s.enddate, diagnosis);
+                else
+                    return UpdateDentalCareContractInfo_V3(patientActorID, s.careproviderid, s.contractid, orgNo, decimal.Parse(s.price), s.startdate, s.enddate, diagnosis);
+            }
+            else
+            {
+                // The empty contract ID takes the removal branch of the overload below.
+                return UpdateDentalCareContractInfo_V3(patientActorID, "", "", "", -1, System.DateTime.Today, System.DateTime.Today, new List<string>());
+            }
+        }
+
+        public DataSet UpdateDentalCareContractInfo_V3(int patientID, string careProviderID, string contractID, string orgNo, decimal price, DateTime startDate, DateTime endDate, List<string>diagnosis)
+        {
+            try
+            {
+                // Works on the patient's service-created contract; a new row with key -1 is added
+                // when none exists.
+                DataSet ds = GetDentalCareContractBypatientID_V3(patientID, DentalCareContractCreationType.FK);
+
+                DataRow dr = null;
+                DataRow dr2 = null;
+                DataView dv = null;
+                orgNo = orgNo.Replace("-", "");
+                orgNo = orgNo.Replace(" ", "");
+                
+                if (ds.Tables["SeDentalCareContract"].Rows.Count > 0)
+                    dr = ds.Tables["SeDentalCareContract"].Rows[0];
+                else
+                {
+                    dr = ds.Tables["SeDentalCareContract"].NewRow();
+                    dr["SeDentalCareContractID"] = -1;
+                    dr["PatientActor_ID"] = patientID;
+                    dr["CreationType"] = (int)DentalCareContractCreationType.FK;
+                    ds.Tables["SeDentalCareContract"].Rows.Add(dr);
+                }
+
+                // Each field is written only when it differs, so unchanged data leaves the row
+                // unmodified and nothing is saved.
+                if (dr["Active"] == DBNull.Value || (bool)dr["Active"] == false)
+                    dr["Active"] = true;
+                if (dr["OrganizationNumber"] == DBNull.Value || dr["OrganizationNumber"].ToString() != orgNo)
+                    dr["OrganizationNumber"] = orgNo;
+                if (dr["DentalCareContractID"] == DBNull.Value || dr["DentalCareContractID"].ToString() != contractID)
+                    dr["DentalCareContractID"] = contractID;
+                if (dr["CareProviderID"] == DBNull.Value || dr["CareProviderID"].ToString() != careProviderID)
+                    dr["CareProviderID"] = careProviderID;
+                if (dr["ContractPrice"] == DBNull.Value || Functions.NotDBNullDecimal(dr["ContractPrice"]) != price)
+                    dr["ContractPrice"] = price;
+                if (dr["StartDate"] == DBNull.Value || (DateTime)dr["StartDate"] != startDate)
+                    dr["StartDate"] = startDate;
+                if (dr["EndDate"] == DBNull.Value || (DateTime)dr["EndDate"] != endDate)
+                    dr["EndDate"] = endDate;
+
+
+                // IDs "0", "-1" or shorter than three characters count as no contract and lead to
+                // removal.
+                if (contractID != "0" && contractID != "-1" && contractID.Length > 2)
+                {
+                    dv = new DataView(ds.Tables["SeDentalCareContractDiagnosis"]);
+                    // New diagnosis rows get temporary negative keys (-1, -2, ...) so they cannot
+                    // clash with database keys.
+                    int dentalCareContractDiagnosisID = -1;
+                    for (int i = 0; i < diagnosis.Count; i++)
+                    {
+                        // The code is put into the filter without quotes, so it is compared as a
+                        // number expression.
+                        dv.RowFilter = "DiagnosisCode = " + diagnosis[i];
+                        // Only diagnoses missing locally are added; local diagnoses absent from
+                        // the list are kept.
+                        if (dv.Count == 0)
+                        {
+                            dr2 = ds.Tables["SeDentalCareContractDiagnosis"].NewRow();
+                            dr2["SeDentalCareContractDiagnosisID"] = dentalCareContractDiagnosisID;
+                            dr2["SeDentalCareContract_ID"] = dr["SeDentalCareContractID"];
+                            dr2["DiagnosisCode"] = diagnosis[i];
+                            ds.Tables["SeDentalCareContractDiagnosis"].Rows.Add(dr2);
+                            dentalCareContractDiagnosisID--;
+                        }
+                    }
+                }
+                else
+                {
+                    // A contract already saved in the database is deleted, while an unsaved new
+                    // row is discarded together with all other pending changes.
+                    if (Functions.NotDBNullInt(dr["SeDentalCareContractID"]) > 0)
+                        dr.Delete();
+                    else
+                        ds.RejectChanges();
+                }
+
+                // Save errors are swallowed inside SaveDentalCareContract_V3, so the returned set
+                // may still hold unsaved changes.
+                if (ds.HasChanges())
+                {
+                    SaveDentalCareContract_V3(ds);
+                }
+
+                return ds;
+
+            }
+            catch (Exception)
+            {
+                throw;
+            }
+        }
+
+        public virtual DataSet GetSePreDefDentalContractByBusinessID_V3(int businessID)
+        {
+            try
+            {
+                TandenFetcher tf = new TandenFetcher();
+                tf.LoginInfo = LoginInfo;
+                // Any failure returns null instead of throwing, so callers must check for null.
+                return tf.GetSePreDefDentalContractByBusinessID_V3(businessID);
+            }
+            catch (Exception ex)
+            {
+                return null;
+            }
+        }
+
+        public virtual DataSet UpdateSePreDefDentalContract_V3(DataSet updatedDataSet)
+        {
+            try
+            {
+                TandenModifier fm = new TandenModifier();
+                fm.LoginInfo = LoginInfo;
+                //First update the the contracts
+                if (updatedDataSet.Tables.Contains("SePreDefDentalContract") && updatedDataSet.Tables["SePreDefDentalContract"].Rows.Count > 0)
+                {
+                    updatedDataSet = fm.UpdateSePreDefDentalContract_V3(updatedDataSet);
+
+                    if (updatedDataSet.Tables.Contains("SePreDefDentalContractDiagnosis") && updatedDataSet.Tables["SePreDefDentalContractDiagnosis"].Rows.Count > 0)
+                        updatedDataSet = fm.UpdateSePreDefDentalContractDiagnosis_V3(updatedDataSet);
+                }
+
+                return updatedDataSet;
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+        }
+
+        public RALLAVIK.DataAccess.Dental.TandenV3.ReceiptType FileSendAttachment_V3(int businessID, string clinicId, string orgNumber, string userId, string filename, string contentType, byte[] base64Content, string externalId, string transactionid, bool endflag, Guid requestId, System.Security.Cryptography.X509Certificates.X509Certificate2 cert)
+        {
+
+            RALLAVIK.DataAccess.Dental.TandenV3.ReceiptType response = null;
+
+            TandenServiceXmlWrapper_V3 ws = new TandenServiceXmlWrapper_V3(this.UrlEndpoint, WSDefaultTimeout);
+
+            try
+            {
+                // MTOM sends the attachment bytes as binary parts instead of inline base64 text.
+                ws.RequireMtom = true;
+                ws.ClientCertificates.Add(cert);
+
+                RALLAVIK.DataAccess.Dental.TandenV3.SendAttachmentRequest2Type attachmentType = new RALLAVIK.DataAccess.Dental.TandenV3.SendAttachmentRequest2Type();
+                RALLAVIK.DataAccess.Dental.TandenV3.base64Binary c = new RALLAVIK.DataAccess.Dental.TandenV3.base64Binary();
+                c.contentType = contentType;
+                c.Value = base64Content;
+
+                attachmentType.requestid = requestId.ToString();
+                attachmentType.content = c;
+                attachmentType.filename = filename;
+                attachmentType.clinicid = clinicId;
+                attachmentType.endflag = endflag;
+                attachmentType.userid = userId;
+                attachmentType.externalid = externalId;
+                attachmentType.organizationnumber = orgNumber.Replace("-", "");
+                // The transaction ID is left-padded with zeros to ten characters, so "123" becomes
+                // "0000000123"; longer values are sent unchanged.
+                attachmentType.transactionid = transactionid.PadLeft(10, '0');
+
+                response = ws.FKTVSendAttachmentv2(attachmentType);
+
+            }
+            catch (System.Web.Services.Protocols.SoapException ex)
+            {
+                throw ex;
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+
+            return response;
+        }
+
+        public void CorrectClaimAmountResult_V3(Guid requestID, int patientActorID, decimal amount)
+        {
+            TandenModifier fm = new TandenModifier();
+            fm.LoginInfo = LoginInfo;
+
+            // The connection is opened before the try, so a failure to connect is thrown without a
+            // rollback.
+            SqlTransaction t;
+            SqlConnection t_conn = new SqlConnection(LoginInfo.ConnectionString);
+            t_conn.Open();
+            t = t_conn.BeginTransaction();
+
+            try
+            {
+                // The correction runs inside one transaction that is committed only if it
+                // completes.
+                fm.CorrectClaimAmountResult_V3(ref t_conn, ref t, requestID, patientActorID, amount);
+                t.Commit(); // accept transaction
+            }
+            catch (Exception ex)
+            {
+                t.Rollback(); // scrap transaction
+                throw ex;
+            }
+        }
+
+    }
+}

@@ -1,0 +1,8 @@
+namespace OPUS.UI.Main
+{
+    public enum FilterStatus
+    {
+        Filter,
+        Normal
+    }
+}

@@ -1,0 +1,7 @@
+namespace OPUS.UI.Main
+{
+    public interface IPrintReceipt
+    {
+        void Print(string text);
+    }
+}

@@ -1,0 +1,9 @@
+namespace OPUS.UI.Main
+{
+    enum LicenseResult
+    {
+        None,
+        Success,
+        Failure
+    }
+}

@@ -1,0 +1,7 @@
+namespace Rallavik.Online.OnlineBooking.Backend.Data
+{
+    public class XOnlineTimeSlotData
+    {
+        public byte[] RowVersion { get; set; }
+    }
+}

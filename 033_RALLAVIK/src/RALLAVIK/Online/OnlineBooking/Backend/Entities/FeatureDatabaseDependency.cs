@@ -1,0 +1,13 @@
+namespace Rallavik.Online.OnlineBooking.Backend.Entities
+{
+    /// <summary>
+    /// Features that depend on the database supporting them.
+    /// </summary>
+    public enum FeatureDatabaseDependency
+    {
+        InsuranceAuditIntegration,
+        HelseNorgeIntegration,
+        InvoiceExportV2,
+        OptinStartUpDate,
+    }
+}

@@ -1,0 +1,16 @@
+using System;
+
+namespace Rallavik.Online.OnlineBooking.Backend.Helpers
+{
+    /// <summary>
+    /// Icelandic form: ddMMyy, a hyphen, then the extra digits.
+    /// </summary>
+    public class IcelandicPersonalNumberBuilder : IDisplayedPersonNumberBuilder
+    {
+        public string GetDisplayedPersonNumber(DateTime birthDate, string additionalDigits)
+        {
+            string personNumber = $"{birthDate.ToString("ddMMyy")}-{additionalDigits}";
+            return personNumber;
+        }
+    }
+}

@@ -1,0 +1,30 @@
+using Rallavik.Online.OnlineBooking.Enums;
+
+namespace Rallavik.Online.OnlineBooking.Backend.Helpers
+{
+    /// <summary>
+    /// Maps a culture name to its personal number format.
+    /// </summary>
+    public static class SSNFormatHelper
+    {
+        public static PersonalIdentificationFormat GetFormat(string cultureString)
+        {
+            // Unlike the builder factory, an unknown culture gives None instead of throwing;
+            // "is-is" is one of these.
+            switch (cultureString.ToLower())
+            {
+                case "sv-se":
+                    return PersonalIdentificationFormat.SwedishSSN;
+                case "nb-no":
+                    return PersonalIdentificationFormat.NorwegianSSN;
+                case "fi-fi":
+                case "sv-fi":
+                    return PersonalIdentificationFormat.FinishSSN;
+                default:
+                    return PersonalIdentificationFormat.None;
+            }
+        }
+    }
+
+
+}

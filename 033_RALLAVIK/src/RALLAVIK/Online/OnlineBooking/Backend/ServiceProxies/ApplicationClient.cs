@@ -1,0 +1,46 @@
+using System;
+using System.Reflection;
+using Rallavik.Online.Infrastructure.Logging;
+using Rallavik.Online.OnlineBooking.Model;
+
+namespace Rallavik.Online.OnlineBooking.Backend.ServiceProxies
+{
+    /// <summary>
+    /// Client for the account activation endpoint.
+    /// </summary>
+    public sealed class ApplicationClient : WebApiClientBase
+    {
+        private static readonly ILog _Logger = LogManager.GetLogger(MethodInfo.GetCurrentMethod().DeclaringType);
+
+        public ApplicationClient(Uri pServiceUri) : base(pServiceUri)
+        {
+        }
+
+        public void ActivateAccount(AccountActivation accountActivation)
+        {
+            Post("AccountActivation", accountActivation);
+        }
+
+        public bool Ping()
+        {
+            // Ping is a GET on the same route that ActivateAccount posts to; the bool comes
+            // straight from the response.
+            var singUpUri = Get<bool>("AccountActivation");
+
+            return singUpUri;
+        }
+
+        protected override ILog Logger
+        {
+            get { return _Logger; }
+        }
+
+        public void CreateAccount(Account account, string password, string userName, string machineName)
+        {
+            // Values are put into the query string unencoded, so characters such as '&' or '=' in
+            // them would split or change the parameters.
+            var uri = $"CreateAccount?id={password}&hostname={machineName}&userName={userName}";
+            Put(uri, account);
+        }
+    }
+}

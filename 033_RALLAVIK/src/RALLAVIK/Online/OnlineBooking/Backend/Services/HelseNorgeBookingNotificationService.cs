@@ -1,0 +1,36 @@
+using System;
+using System.Threading.Tasks;
+using Rallavik.Online.Infrastructure.Api;
+using Rallavik.Online.OnlineBooking.Backend.Entities.Orm;
+using Rallavik.Online.OnlineBooking.Backend.Helpers.Fhir;
+using Rallavik.Online.OnlineBooking.Backend.ServiceProxies;
+using Rallavik.Online.OnlineBooking.Model.FHIR.HelseNorge;
+
+namespace Rallavik.Online.OnlineBooking.Backend.Services
+{
+    /// <summary>
+    /// Turns a booking notification into a FHIR appointment and uploads it through the shared
+    /// client.
+    /// </summary>
+    public class HelseNorgeBookingNotificationService : IHelseNorgeBookingNotificationService
+    {
+        /// <summary>
+        /// The field is static, so every construction replaces the client used by all instances.
+        /// </summary>
+        private static HelseNorgeSynchronizeBookingsClient _helseNorgeSynchronizeBookingsClient;
+
+        public HelseNorgeBookingNotificationService(HelseNorgeSynchronizeBookingsClient helseNorgeSynchronizeBookingsClient)
+        {
+            _helseNorgeSynchronizeBookingsClient = helseNorgeSynchronizeBookingsClient;
+        }       
+
+        public async Task<ApiResponse> SynchronizeBookingAsync(BookingNotification newBookingNotification, Guid databaseId)
+        {
+            var fhirBookingModelHelper = new FhirBookingModelHelper();
+            // The database id is passed into the FHIR appointment together with the booking.
+            var fhirAppointment = fhirBookingModelHelper.CreateFhirAppointment(newBookingNotification, databaseId);
+
+            return await _helseNorgeSynchronizeBookingsClient.UploadBookingToHelseNorgeAsync(fhirAppointment);
+        }
+    }
+}

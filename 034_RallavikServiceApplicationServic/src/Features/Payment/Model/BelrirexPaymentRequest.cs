@@ -1,0 +1,39 @@
+using Newtonsoft.Json;
+using System;
+
+namespace Rallavik.Service.ApplicationServices.Features.Payment.Model;
+
+public class BelrirexPaymentRequest
+{
+    [JsonProperty("operationId")]
+    public Guid OperationId { get; set; }
+    [JsonProperty("amounts")]
+    public BelrirexBase.Amount Amount { get; set; }
+    [JsonProperty("salesLocationId")]
+    public string SalesLocationId { get; set; }
+    [JsonProperty("printReceipt")]
+    public bool PrintReceipt { get; set; }
+    [JsonProperty("manualEntry")]
+    public bool ManualEntry { get; set; }
+    [JsonProperty("customData")]
+    public BelrirexBase.CustomData CustomData { get; set; }
+
+    public static BelrirexPaymentRequest CreatePaymentAsync(decimal amount, string operatorId, int initialJournalId, Guid operationId) =>
+       new()
+       {
+           OperationId = operationId,
+           Amount = new BelrirexBase.Amount
+           {
+               Base = amount
+           },
+           SalesLocationId = string.IsNullOrEmpty(operatorId) ? null : operatorId,
+           PrintReceipt = false,
+           ManualEntry = false,
+           CustomData = new BelrirexBase.CustomData
+           {
+               JournalId = initialJournalId.ToString(),
+               Amount = amount.ToString(System.Globalization.CultureInfo.InvariantCulture),
+
+           }
+       };
+}

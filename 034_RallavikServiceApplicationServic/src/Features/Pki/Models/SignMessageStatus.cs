@@ -1,0 +1,7 @@
+namespace Rallavik.Service.ApplicationServices.Features.Pki.Models;
+
+public static class SignMessageStatus
+{
+    public static string SUCCESS = "SUCCESS";
+    public static string FAILURE = "FAILURE";
+}

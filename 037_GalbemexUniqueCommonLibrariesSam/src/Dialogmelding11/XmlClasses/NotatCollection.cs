@@ -1,0 +1,14 @@
+using System.Collections.Generic;
+
+namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Dialogmelding11.XmlClasses 
+
+{
+	/// <summary>
+	/// Typed list of Notat elements for XML serialization.
+	/// </summary>
+	[System.Serializable()]
+	[System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)]
+	public class NotatCollection : System.Collections.Generic.List<Notat>
+	{
+	}
+}

@@ -1,0 +1,16 @@
+using System.Collections;
+
+namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Labsvar_v14.XmlClasses
+{
+    /// <summary>
+    /// Summary description for IHCPersonCollectionParent.
+    /// </summary>
+    internal interface IHCPersonCollectionParent
+    {
+        /// <summary>
+        /// Enumerates HCPersonCollection.
+        /// </summary>
+        IEnumerator HCPersonEnumerator { get; }
+        HCPersonCollection HCPersonCollection { get; set; }
+    }
+}

@@ -1,0 +1,13 @@
+namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Labsvar_v14.XmlClasses
+{
+    /// <summary>
+    /// Summary description for IInstParent.
+    /// </summary>
+    internal interface IInstParent 
+    {
+        /// <summary>
+        /// Gives access to the Inst.
+        /// </summary>
+        Inst inst { get; set; }
+    }	
+}

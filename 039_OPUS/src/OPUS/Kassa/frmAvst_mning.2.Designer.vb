@@ -1,0 +1,6 @@
+Namespace OPUS.Kassa
+Partial Class frmAvstämning
+    Inherits OPUS.UI.General.frmBase
+
+End Class
+End Namespace

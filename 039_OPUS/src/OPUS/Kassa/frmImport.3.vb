@@ -1,0 +1,1296 @@
+#Region "Imports"
+
+Imports VB = Microsoft.VisualBasic
+Imports Microsoft.VisualBasic.Compatibility
+Imports System.Windows.Forms
+Imports System.Linq
+Imports OPUS.[Global]
+
+#End Region
+
+Namespace OPUS.Kassa
+Partial Friend Class frmImport
+    Inherits OPUS.UI.General.frmBase
+
+    ''' <summary>
+    ''' Posts every untransferred sexport row for the current license into TransReg, then flags
+    ''' those rows as transferred. The result is 0 when the customer is not PTJC or PTJL, and 0 when
+    ''' an error occurs. On success the result is set to True, which as a Short is -1. Callers
+    ''' should therefore test for nonzero rather than for 1.
+    ''' </summary>
+    Private Function fStartLANVIVIO() As Short
+
+        Dim RSavst As ADODB.Recordset
+        Dim RSTemp As ADODB.Recordset
+        Dim lSokText As String
+        Dim lNextID As Integer
+
+        Dim iCounter As Short
+        ' Only entries 1 to 19 are assigned. No code path below indexes past 17.
+        Dim sKontoBenamning(22) As String
+
+        Dim LSavstNr As Integer
+        Dim vBelopp As Double
+        Dim sBelopp As String
+        Dim iEnhet As Short
+        Dim bExportEffekterat As Boolean
+        ' Index n of sfält (the sexport column holding the amount) and index n of sKontoBenamning
+        ' (the account name) describe the same item. The loop pairs them by iEnhet, so both tables
+        ' must change together. Items 20 to 22 are read by column name in the formulas after the
+        ' loop, never through this index.
+        Dim sfält(22) As String
+        Dim lBusiness_id As Long
+
+        Dim lArvode As Double
+        Dim lFakturerat As Double
+        Dim lUtest As Double
+        Dim lAvskr As Double
+        Dim lKundFordr As Double
+
+        Dim strMsg As String
+
+        fStartLANVIVIO = 0
+
+        ' Only PTJC and PTJL continue. Any other customer gets a message and result 0 before any
+        ' database work is done.
+        Select Case gsKund
+            Case "PTJC", "PTJL"
+            Case Else
+                strMsg = LoadResString(763) & gsKund & vbCrLf
+                strMsg = strMsg & LoadResString(722)
+                MsgBox(Strmsg, MsgBoxStyle.Information, LoadResString(705))
+                fStartLANVIVIO = 0
+                Exit Function
+        End Select
+
+        On Error GoTo ErrorHandler
+
+        ' Cleared before any work, so an early error does not attempt a rollback.
+        OngoingTransaction = False
+
+        Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+
+        sfält(1) = "Arvode"
+        sfält(2) = "Moms1"
+        sfält(3) = "Moms2"
+        sfält(4) = "FK_Andel"
+        sfält(5) = "FinAvg"
+        sfält(6) = "Ranta"
+        sfält(7) = "Forsaljning"
+        sfält(8) = "Avskrivningar"
+        sfält(9) = "KontInbet"
+        sfält(10) = "KortInbet"
+        sfält(11) = "CashKortInbet"
+        sfält(12) = "CentrInbet"
+        sfält(13) = "PostGiroInbet"
+        sfält(14) = "BankGiroInbet"
+        sfält(15) = "Fakturerat"
+        sfält(16) = "Utestaende"
+        sfält(17) = "Landsting"
+        sfält(18) = "AnBet"
+        sfält(19) = "InbetMFaktura"
+        sfält(20) = "FaktureratFK"
+        sfält(21) = "BetalningFK"
+        sfält(22) = "AvskrivningarFK"
+
+        sKontoBenamning(1) = "Arvode"
+        sKontoBenamning(2) = "Utgående moms1"
+        sKontoBenamning(3) = "Utgående moms2"
+        sKontoBenamning(4) = "Fordran fk"
+        sKontoBenamning(5) = "Faktureringsavgift"
+        sKontoBenamning(6) = "Ränteintäkt"
+        sKontoBenamning(7) = "Försäljn dental produkt"
+        sKontoBenamning(8) = "Kundförlust, avskrivn"
+
+        sKontoBenamning(9) = "Kassa"
+        sKontoBenamning(10) = "Betalkort"
+        sKontoBenamning(11) = "Cashkort"
+        sKontoBenamning(12) = "Central betalning"
+        sKontoBenamning(13) = "Postgiro"
+        sKontoBenamning(14) = "Bankgiro"
+        sKontoBenamning(15) = "Fakturerat"
+        sKontoBenamning(16) = "Fordran patient"
+        sKontoBenamning(17) = "Landstingsandel"
+        sKontoBenamning(18) = "Utest ej fakturerat"
+        sKontoBenamning(19) = "Utest ej fakturerat fk"
+
+        Me.ProgressBar1.Visible = True
+        Me.ProgressBar2.Visible = True
+
+        lSokText = "SELECT * FROM sexport where overfort = 0 " & _
+        "AND RID = " & gsBusinessLicenseID
+
+        RSavst = New ADODB.Recordset
+        ' A static cursor is used so that RecordCount returns the real number of rows. A
+        ' forward-only cursor reports -1, which cannot serve as a progress bar maximum.
+        RSavst.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+
+        ProgressBar1.Minimum = 0
+        ' On an empty result the maximum is left unchanged. The loop below does not run, and the
+        ' UPDATE finds no rows to flag.
+        If Not RSavst.EOF Then
+            ProgressBar1.Maximum = RSavst.RecordCount
+        End If
+
+        ProgressBar1.Value = 0
+
+        If Not RSavst.EOF Then
+
+            ' TransID is not generated by the database. The first value is max(TransID) + 1, or 1
+            ' when the table has no rows or its maximum is not positive. Every executed INSERT
+            ' below must be followed by lNextID + 1, or the next row reuses the same TransID. This
+            ' lookup only runs when there are rows to post, so lNextID stays 0 on an empty batch,
+            ' where the loop never runs.
+            lSokText = "SELECT max(TransID) as NextID FROM TransReg"
+            RSTemp = New ADODB.Recordset
+            RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+            If Not RSTemp.EOF Then
+                If Not IsDBNull(RSTemp.Fields("NextID").Value) AndAlso RSTemp.Fields("NextID").Value > 0 Then
+                    lNextID = RSTemp.Fields("NextID").Value + 1
+                Else
+                    lNextID = 1
+                End If
+            End If
+            RSTemp = Nothing
+        End If
+
+        ' OngoingTransaction is set here, after the read-only queries. An error raised earlier has
+        ' written nothing, so the handler skips the rollback.
+        OngoingTransaction = True
+
+        ' The transaction lives on this second connection. Only the INSERT statements run through
+        ' ConnTemp; all Account and Business lookups run through ConnOpus outside it. A rollback
+        ' therefore removes every TransReg row written in this run.
+        ConnTemp = New ADODB.Connection
+        With ConnTemp
+            .ConnectionString = ConnOpus.ConnectionString
+            .Open()
+        End With
+
+        'Start transaktion
+        ConnTemp.BeginTrans()
+
+        Do While Not RSavst.EOF
+
+            ProgressBar1.Value = ProgressBar1.Value + 1
+
+            ' The second bar counts the 17 loop items and is reset for each sexport row.
+            ProgressBar2.Maximum = 17
+            ProgressBar2.Minimum = 0
+            ProgressBar2.Value = 0
+
+            'loopa varje enhet i avstämningposten
+            For iEnhet = 1 To 17
+
+                ProgressBar2.Value = ProgressBar2.Value + 1
+
+                ' Items 4, 8, 12, 15 and 16 are not posted from their raw field. After the loop,
+                ' 16 (Fordran patient) is posted from lUtest, 4 (Fordran fk) from lFakturerat, 8
+                ' (Kundförlust, avskrivn) from lAvskr and 12 (Central betalning) from lKundFordr.
+                ' 15 (Fakturerat) only feeds the lUtest formula. Posting any of these here as well
+                ' would book the item twice.
+                If iEnhet = 4 Or iEnhet = 15 Or iEnhet = 16 Then
+
+                    'Hoppa över tag 4, 15, 16
+                ElseIf iEnhet = 8 Or iEnhet = 12 Then
+                    'Hoppa över överskrivningar här för PTJC 12/5 2014
+                Else
+
+                    ' Business_ID comes from the ActorID of the Business whose license matches
+                    ' this sexport row's RID. An ActorID of 0 is written as 0. An empty result
+                    ' raises an ADO error when the field is read, and the handler then rolls back.
+                    lSokText = "Select ActorID as Business_ID From Business where businesslicenseid = " & RSavst.Fields("RID").Value
+                    RSTemp = New ADODB.Recordset
+                    RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                    If RSTemp.Fields("Business_id").Value <> 0 Then
+                        lBusiness_id = RSTemp.Fields("Business_id").Value
+                    Else
+                        lBusiness_id = 0
+                    End If
+                    RSTemp.Close()
+                    RSTemp = Nothing
+
+                    ' Hämta reskontrakontot internnr 
+                    lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+                    ' The account is matched on its exact name from sKontoBenamning. Renaming an
+                    ' entry changes which account is found. A name with no Account row makes the
+                    ' field read below raise an error, which rolls back the batch. These names are
+                    ' spliced into the SQL unescaped, so none may contain a single quote.
+                    lSokText = lSokText & "AccountName = '" & sKontoBenamning(iEnhet) & "'"
+                    RSTemp = New ADODB.Recordset
+                    RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                    ' An ExternNo of 0 means the item has no external account. The Else branch
+                    ' sets LSavstNr to 0 and nothing is posted for the item.
+                    If RSTemp.Fields(0).Value <> 0 Then
+
+                        LSavstNr = RSTemp.Fields(0).Value
+
+                        RSTemp.Close()
+                        RSTemp = Nothing
+
+                        lSokText = "INSERT INTO TransReg" & _
+                        " ([TransID]" & _
+                        ",[Status] " & _
+                        ",[KvittoID]" & _
+                        ",[KontoID] " & _
+                        ",[Belopp] " & _
+                        ",[Kod] " & _
+                        ",[AvstamningsID] " & _
+                        ",[ExportID] " & _
+                        ",[ImportID]" & _
+                        ",[BehandlarID] " & _
+                        ",[Business_ID] " & _
+                        ",[Text] " & _
+                        ",[Datum] " & _
+                        ",[OverforingsID] " & _
+                        ",[KontoBenamning] " & _
+                        ",[Kvittointervall] " & _
+                        ",[Account_InternNo])" & _
+                        " VALUES( "
+
+                        ' Str puts a leading space before positive numbers, which does no harm
+                        ' inside the VALUES list.
+                        lSokText = lSokText & Str(lNextID) & ", "
+
+                        lSokText = lSokText & "'Ö', "
+
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & Str(LSavstNr) & ", "
+
+                        ' Revenue and VAT items 1, 2, 3, 5, 6 and 7 are stored negated, while
+                        ' payment items keep the sign of their sexport column. The counter-entry
+                        ' further down uses the opposite sign for each case, so every main row and
+                        ' its counter-row sum to zero. A null amount makes CDbl raise, and the
+                        ' handler then rolls back the whole run.
+                        Select Case iEnhet
+                            Case 1, 2, 3, 5, 6, 7
+                                vBelopp = -CDbl(RSavst.Fields(sfält(iEnhet)).Value)
+                            Case Else
+                                vBelopp = CDbl(RSavst.Fields(sfält(iEnhet)).Value)
+                        End Select
+                        sBelopp = CStr(vBelopp)
+                        ' CStr follows the current culture, which may write a comma as the decimal
+                        ' separator, and SQL needs a dot. Example: -1234,5 becomes -1234.5. The
+                        ' Mid assignment replaces exactly one character, so the length is
+                        ' unchanged. The same conversion is repeated for every amount below.
+                        iCounter = InStr(sBelopp, ",")
+                        If iCounter Then
+                            Mid(sBelopp, iCounter) = "."
+                        End If
+
+                        lSokText = lSokText & sBelopp & ", "
+                        ' Kod follows the payment channel: item 9 gets 3001, 10 gets 3002, 11 gets
+                        ' 3003, 13 gets 3005, 14 gets 3004, and every other item gets 3000. Items
+                        ' 13 and 14 are not in ascending code order, so keep the pairs as they are
+                        ' when editing.
+                        If iEnhet = 9 Then
+                            lSokText = lSokText & CStr(3001) & ", "
+                        ElseIf iEnhet = 10 Then
+                            lSokText = lSokText & CStr(3002) & ", "
+                        ElseIf iEnhet = 11 Then
+                            lSokText = lSokText & CStr(3003) & ", "
+                        ElseIf iEnhet = 13 Then
+                            lSokText = lSokText & CStr(3005) & ", "
+                        ElseIf iEnhet = 14 Then
+                            lSokText = lSokText & CStr(3004) & ", "
+                        Else
+                            lSokText = lSokText & CStr(3000) & ", "
+                        End If
+
+                        'AvstNr, AvstID, ExportID, InporttID
+
+                        lSokText = lSokText & "0,0,"
+
+                        ' The first column of the sexport row is written into ImportID for every
+                        ' row posted from it.
+                        lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                        'kassaFasta, beh
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & lBusiness_id & ", "
+
+                        Select Case gsKund
+                            Case "NO"
+                                lSokText = lSokText & "'Overføring, " & sKontoBenamning(iEnhet) & "', "
+                            Case Else
+                                lSokText = lSokText & "'Överföring Opus, " & sKontoBenamning(iEnhet) & "', "
+                        End Select
+
+                        'Datum
+                        lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                        '"Överföring av betalningar"
+                        lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", '" & sKontoBenamning(iEnhet) & "', '"
+                        ' The & "" forces a string value. Replace then doubles each single quote
+                        ' so the receipt text cannot end its SQL literal early.
+                        lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                        ' The statement is built for every item but executed only when both the
+                        ' amount and the account number are nonzero. lNextID advances only after
+                        ' an execution, so skipped items leave no gap in TransID.
+                        If Not iEnhet = 15 And vBelopp <> 0 And LSavstNr <> 0 Then
+                            ConnTemp.Execute(lSokText)
+                            lNextID = lNextID + 1
+
+                            ' Items that reach here get a counter-row with the opposite sign and
+                            ' Kod 9000. The counter-row goes to the account whose InternNo is 320
+                            ' and is labelled 'Patientarvode'. Item 1 (Arvode) is not in the case
+                            ' list below and gets no counter-row.
+                            If gsKund = "PTJC" Or gsKund = "PTJL" Then
+
+                                '9000,-Fordran pat fk
+                                Select Case iEnhet
+                                    Case 2, 3, 5, 6, 7, 8, 9, 10, 11, 12, 13, 14, 16, 17, 18
+                                        lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+                                        lSokText = lSokText & "InternNo = 320"
+                                        RSTemp = New ADODB.Recordset
+                                        RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                                        If RSTemp.Fields(0).Value <> 0 Then
+                                            LSavstNr = RSTemp.Fields(0).Value
+                                        End If
+
+                                        lSokText = "INSERT INTO TransReg" & _
+                                               " ([TransID]" & _
+                                               ",[Status] " & _
+                                               ",[KvittoID]" & _
+                                               ",[KontoID] " & _
+                                               ",[Belopp] " & _
+                                               ",[Kod] " & _
+                                               ",[AvstamningsID] " & _
+                                               ",[ExportID] " & _
+                                               ",[ImportID]" & _
+                                               ",[BehandlarID] " & _
+                                               ",[Business_ID] " & _
+                                               ",[Text] " & _
+                                               ",[Datum] " & _
+                                               ",[OverforingsID] " & _
+                                               ",[KontoBenamning] " & _
+                                               ",[Kvittointervall] " & _
+                                               ",[Account_InternNo])" & _
+                                               " VALUES( "
+
+                                        lSokText = lSokText & Str(lNextID) & ", "
+
+                                        lSokText = lSokText & "'Ö', "
+
+                                        lSokText = lSokText & "0, "
+
+                                        lSokText = lSokText & Str(LSavstNr) & ", "
+
+                                        Select Case iEnhet
+                                            Case 1, 2, 3, 5, 6, 7
+                                                vBelopp = CDbl(RSavst.Fields(sfält(iEnhet)).Value)
+                                            Case Else
+                                                vBelopp = -CDbl(RSavst.Fields(sfält(iEnhet)).Value)
+                                        End Select
+                                        sBelopp = CStr(vBelopp)
+                                        iCounter = InStr(sBelopp, ",")
+                                        If iCounter Then
+                                            Mid(sBelopp, iCounter) = "."
+                                        End If
+
+                                        lSokText = lSokText & sBelopp & ", "
+
+                                        lSokText = lSokText & CStr(9000) & ", "
+
+
+                                        'AvstNr, AvstID, ExportID, InporttID
+
+                                        lSokText = lSokText & "0,0,"
+
+                                        lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                                        'kassaFasta, beh
+                                        lSokText = lSokText & "0, "
+
+                                        lSokText = lSokText & lBusiness_id & ", "
+
+                                        Select Case gsKund
+                                            Case "NO"
+                                                lSokText = lSokText & "'Overføring, " & sKontoBenamning(iEnhet) & "', "
+                                            Case Else
+                                                lSokText = lSokText & "'Överföring Opus, " & sKontoBenamning(iEnhet) & "', "
+                                        End Select
+
+                                        'Datum
+                                        lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                                        '"Överföring av betalningar"
+                                        lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", 'Patientarvode', '"
+                                        lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                                        ConnTemp.Execute(lSokText)
+                                        lNextID = lNextID + 1
+
+                                    Case 4
+                                        'Fordran fk  9000
+                                        lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+                                        lSokText = lSokText & "InternNo = 321"
+                                        RSTemp = New ADODB.Recordset
+                                        RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                                        If RSTemp.Fields(0).Value <> 0 Then
+                                            LSavstNr = RSTemp.Fields(0).Value
+                                        End If
+
+                                        lSokText = "INSERT INTO TransReg" & _
+                                               " ([TransID]" & _
+                                               ",[Status] " & _
+                                               ",[KvittoID]" & _
+                                               ",[KontoID] " & _
+                                               ",[Belopp] " & _
+                                               ",[Kod] " & _
+                                               ",[AvstamningsID] " & _
+                                               ",[ExportID] " & _
+                                               ",[ImportID]" & _
+                                               ",[BehandlarID] " & _
+                                               ",[Business_ID] " & _
+                                               ",[Text] " & _
+                                               ",[Datum] " & _
+                                               ",[OverforingsID] " & _
+                                               ",[KontoBenamning] " & _
+                                               ",[Kvittointervall] " & _
+                                               ",[Account_InternNo])" & _
+                                               " VALUES( "
+
+                                        lSokText = lSokText & Str(lNextID) & ", "
+
+                                        lSokText = lSokText & "'Ö', "
+
+                                        lSokText = lSokText & "0, "
+
+                                        lSokText = lSokText & Str(LSavstNr) & ", "
+
+                                        'iEnhet = 4
+                                        vBelopp = -CDbl(RSavst.Fields(sfält(iEnhet)).Value)
+
+                                        sBelopp = CStr(vBelopp)
+                                        iCounter = InStr(sBelopp, ",")
+                                        If iCounter Then
+                                            Mid(sBelopp, iCounter) = "."
+                                        End If
+
+                                        lSokText = lSokText & sBelopp & ", "
+
+                                        lSokText = lSokText & CStr(9000) & ", "
+
+
+                                        'AvstNr, AvstID, ExportID, InporttID
+
+                                        lSokText = lSokText & "0,0,"
+
+                                        lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                                        'kassaFasta, beh
+                                        lSokText = lSokText & "0, "
+
+                                        lSokText = lSokText & lBusiness_id & ", "
+
+                                        Select Case gsKund
+                                            Case "NO"
+                                                lSokText = lSokText & "'Overføring, " & sKontoBenamning(iEnhet) & "', "
+                                            Case Else
+                                                lSokText = lSokText & "'Överföring Opus, " & sKontoBenamning(iEnhet) & "', "
+                                        End Select
+
+                                        'Datum
+                                        lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                                        '"Överföring av betalningar"
+                                        lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", 'Förändr fordran fk', '"
+                                        lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                                        ConnTemp.Execute(lSokText)
+                                        lNextID = lNextID + 1
+
+                                End Select
+
+                            End If
+                        End If
+
+                    Else
+                        LSavstNr = 0
+                        RSTemp.Close()
+                        RSTemp = Nothing
+                    End If
+
+                End If
+
+            Next iEnhet
+
+            lArvode = RSavst.Fields("Utestaende").Value - RSavst.Fields("fakturerat").Value + RSavst.Fields("CentrInbet").Value
+            lArvode = lArvode + RSavst.Fields("PostGiroInbet").Value + RSavst.Fields("BankGiroInbet").Value + _
+            RSavst.Fields("InbetMFaktura").Value
+
+            lArvode = lArvode + RSavst.Fields("Avskrivningar").Value - RSavst.Fields("AvskrivningarFK").Value - RSavst.Fields("BetalningFK").Value
+
+            lFakturerat = RSavst.Fields("FK_Andel").Value - RSavst.Fields("FaktureratFK").Value
+
+            ' lUtest is the amount posted to 'Fordran patient'. Example: fakturerat 1000,
+            ' CentrInbet 200, PostGiroInbet 100, BankGiroInbet 50, InbetMFaktura 0, Avskrivningar
+            ' 30, AvskrivningarFK 10 and BetalningFK 20 give 1000 - 200 - 100 - 50 - 0 - 30 + 10 +
+            ' 20 = 650.
+            lUtest = RSavst.Fields("fakturerat").Value - RSavst.Fields("CentrInbet").Value - RSavst.Fields("PostGiroInbet").Value
+            lUtest = lUtest - RSavst.Fields("BankGiroInbet").Value - RSavst.Fields("InbetMFaktura").Value
+            lUtest = lUtest - RSavst.Fields("Avskrivningar").Value + RSavst.Fields("AvskrivningarFK").Value + RSavst.Fields("BetalningFK").Value
+
+            ' Write-offs excluding the FK share, for example 30 - 10 = 20. The result is posted
+            ' after the loop in place of the raw Avskrivningar column, which the loop skips as
+            ' item 8.
+            lAvskr = CDbl(RSavst.Fields("Avskrivningar").Value) - CDbl(RSavst.Fields("AvskrivningarFK").Value)
+
+            ' Central payments excluding the FK payment, for example 200 - 20 = 180. The result is
+            ' posted in place of the raw CentrInbet column, which the loop skips as item 12.
+            lKundFordr = CDbl(RSavst.Fields("CentrInbet").Value) - CDbl(RSavst.Fields("BetalningFK").Value)
+            ' Only FaktureratFK alone is posted to 'Fordran fk'. With the example values above, a
+            ' FaktureratFK of 40 posts 40 and a counter-row of -40.
+            lFakturerat = RSavst.Fields("FaktureratFK").Value
+
+            'Fordran patient avd fk 9000
+            lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+            ' The receivable row uses Kod 3000 and the sign of lUtest as computed, so 650 in the
+            ' example. The counter-row below posts -650.
+            lSokText = lSokText & "AccountName = '" & sKontoBenamning(16) & "'"
+            RSTemp = New ADODB.Recordset
+            RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+            If RSTemp.Fields(0).Value <> 0 Then
+                LSavstNr = RSTemp.Fields(0).Value
+                RSTemp.Close()
+                RSTemp = Nothing
+                lSokText = "INSERT INTO TransReg" & _
+                       " ([TransID]" & _
+                       ",[Status] " & _
+                       ",[KvittoID]" & _
+                       ",[KontoID] " & _
+                       ",[Belopp] " & _
+                       ",[Kod] " & _
+                       ",[AvstamningsID] " & _
+                       ",[ExportID] " & _
+                       ",[ImportID]" & _
+                       ",[BehandlarID] " & _
+                       ",[Business_ID] " & _
+                       ",[Text] " & _
+                       ",[Datum] " & _
+                       ",[OverforingsID] " & _
+                       ",[KontoBenamning] " & _
+                       ",[Kvittointervall] " & _
+                       ",[Account_InternNo])" & _
+                       " VALUES( "
+
+                lSokText = lSokText & Str(lNextID) & ", "
+
+                lSokText = lSokText & "'Ö', "
+
+                lSokText = lSokText & "0, "
+
+                lSokText = lSokText & Str(LSavstNr) & ", "
+
+                sBelopp = CStr(lUtest)
+                iCounter = InStr(sBelopp, ",")
+                If iCounter Then
+                    Mid(sBelopp, iCounter) = "."
+                End If
+
+                lSokText = lSokText & sBelopp & ", "
+
+                lSokText = lSokText & CStr(3000) & ", "
+
+                'AvstNr, AvstID, ExportID, InporttID
+
+                lSokText = lSokText & "0,0,"
+
+                lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                'kassaFasta, beh
+                lSokText = lSokText & "0, "
+
+                lSokText = lSokText & lBusiness_id & ", "
+
+                Select Case gsKund
+                    Case "NO"
+                        lSokText = lSokText & "'Overføring, " & sKontoBenamning(16) & "', "
+                    Case Else
+                        lSokText = lSokText & "'Överföring Opus, " & sKontoBenamning(16) & "', "
+                End Select
+
+                'Datum
+                lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                '"Överföring av betalningar"
+                lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", '" & sKontoBenamning(16) & "', '"
+                lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                If lUtest <> 0 And LSavstNr <> 0 Then
+                    ConnTemp.Execute(lSokText)
+                    lNextID = lNextID + 1
+                End If
+
+            End If
+
+            If lUtest <> 0 And LSavstNr <> 0 Then
+
+                If gsKund = "PTJC" Or gsKund = "PTJL" Then
+
+                    '9000,-Fordran pat fk
+                    lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+                    lSokText = lSokText & "InternNo = 320"
+                    RSTemp = New ADODB.Recordset
+                    RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                    If RSTemp.Fields(0).Value <> 0 Then
+                        LSavstNr = RSTemp.Fields(0).Value
+                        RSTemp.Close()
+                        RSTemp = Nothing
+
+                        lSokText = "INSERT INTO TransReg" & _
+                               " ([TransID]" & _
+                               ",[Status] " & _
+                               ",[KvittoID]" & _
+                               ",[KontoID] " & _
+                               ",[Belopp] " & _
+                               ",[Kod] " & _
+                               ",[AvstamningsID] " & _
+                               ",[ExportID] " & _
+                               ",[ImportID]" & _
+                               ",[BehandlarID] " & _
+                               ",[Business_ID] " & _
+                               ",[Text] " & _
+                               ",[Datum] " & _
+                               ",[OverforingsID] " & _
+                               ",[KontoBenamning] " & _
+                               ",[Kvittointervall] " & _
+                               ",[Account_InternNo])" & _
+                               " VALUES( "
+
+                        lSokText = lSokText & Str(lNextID) & ", "
+
+                        lSokText = lSokText & "'Ö', "
+
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & Str(LSavstNr) & ", "
+
+                        ' lUtest is negated in place. It is recomputed for the next sexport row,
+                        ' and nothing later in this iteration reads it.
+                        lUtest = lUtest * (-1)
+                        sBelopp = CStr(lUtest)
+                        iCounter = InStr(sBelopp, ",")
+                        If iCounter Then
+                            Mid(sBelopp, iCounter) = "."
+                        End If
+
+                        lSokText = lSokText & sBelopp & ", "
+
+                        lSokText = lSokText & CStr(9000) & ", "
+
+
+                        'AvstNr, AvstID, ExportID, InporttID
+
+                        lSokText = lSokText & "0,0,"
+
+                        lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                        'kassaFasta, beh
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & lBusiness_id & ", "
+
+                        ' This Text value is fixed, while most other rows pick their text through
+                        ' gsKund.
+                        lSokText = lSokText & "'Överföring Opus, Patientarvode', "
+
+                        'Datum
+                        lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                        '"Överföring av betalningar"
+                        lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", 'Patientarvode', '"
+                        lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                        ConnTemp.Execute(lSokText)
+                        lNextID = lNextID + 1
+
+                    End If
+
+                End If
+
+            End If
+
+            'Fordran fk 
+            lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+            lSokText = lSokText & "AccountName = '" & sKontoBenamning(4) & "'"
+            RSTemp = New ADODB.Recordset
+            RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+            If RSTemp.Fields(0).Value <> 0 Then
+                LSavstNr = RSTemp.Fields(0).Value
+                RSTemp.Close()
+                RSTemp = Nothing
+
+                lSokText = "INSERT INTO TransReg" & _
+                       " ([TransID]" & _
+                       ",[Status] " & _
+                       ",[KvittoID]" & _
+                       ",[KontoID] " & _
+                       ",[Belopp] " & _
+                       ",[Kod] " & _
+                       ",[AvstamningsID] " & _
+                       ",[ExportID] " & _
+                       ",[ImportID]" & _
+                       ",[BehandlarID] " & _
+                       ",[Business_ID] " & _
+                       ",[Text] " & _
+                       ",[Datum] " & _
+                       ",[OverforingsID] " & _
+                       ",[KontoBenamning] " & _
+                       ",[Kvittointervall] " & _
+                       ",[Account_InternNo])" & _
+                       " VALUES( "
+
+                lSokText = lSokText & Str(lNextID) & ", "
+
+                lSokText = lSokText & "'Ö', "
+
+                lSokText = lSokText & "0, "
+
+                lSokText = lSokText & Str(LSavstNr) & ", "
+
+                sBelopp = CStr(lFakturerat)
+                iCounter = InStr(sBelopp, ",")
+                If iCounter Then
+                    Mid(sBelopp, iCounter) = "."
+                End If
+
+                lSokText = lSokText & sBelopp & ", "
+
+                lSokText = lSokText & CStr(3000) & ", "
+
+
+                'AvstNr, AvstID, ExportID, InporttID
+
+                lSokText = lSokText & "0,0,"
+
+                lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                'kassaFasta, beh
+                lSokText = lSokText & "0, "
+
+                lSokText = lSokText & lBusiness_id & ", "
+
+                Select Case gsKund
+                    Case "NO"
+                        lSokText = lSokText & "'Overføring, " & sKontoBenamning(4) & "', "
+                    Case Else
+                        lSokText = lSokText & "'Överföring Opus, " & sKontoBenamning(4) & "', "
+                End Select
+
+                'Datum
+                lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                '"Överföring av betalningar"
+                lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", '" & sKontoBenamning(4) & "', '"
+                lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                If lFakturerat <> 0 And LSavstNr <> 0 Then
+                    ConnTemp.Execute(lSokText)
+                    lNextID = lNextID + 1
+                End If
+
+            End If
+
+            If lFakturerat <> 0 And LSavstNr <> 0 Then
+
+                If gsKund = "PTJC" Or gsKund = "PTJL" Then
+
+                    lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+                    ' The Fordran fk counter-row goes to the account with InternNo 321, not 320 as
+                    ' used for the patient counter-rows.
+                    lSokText = lSokText & "InternNo = 321"
+                    RSTemp = New ADODB.Recordset
+                    RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                    If RSTemp.Fields(0).Value <> 0 Then
+                        LSavstNr = RSTemp.Fields(0).Value
+                        RSTemp.Close()
+                        RSTemp = Nothing
+
+                        lSokText = "INSERT INTO TransReg" & _
+                               " ([TransID]" & _
+                               ",[Status] " & _
+                               ",[KvittoID]" & _
+                               ",[KontoID] " & _
+                               ",[Belopp] " & _
+                               ",[Kod] " & _
+                               ",[AvstamningsID] " & _
+                               ",[ExportID] " & _
+                               ",[ImportID]" & _
+                               ",[BehandlarID] " & _
+                               ",[Business_ID] " & _
+                               ",[Text] " & _
+                               ",[Datum] " & _
+                               ",[OverforingsID] " & _
+                               ",[KontoBenamning] " & _
+                               ",[Kvittointervall] " & _
+                               ",[Account_InternNo])" & _
+                               " VALUES( "
+
+                        lSokText = lSokText & Str(lNextID) & ", "
+
+                        lSokText = lSokText & "'Ö', "
+
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & Str(LSavstNr) & ", "
+
+                        ' Negated in place like lUtest above. lFakturerat is reassigned for each
+                        ' row before it is used again.
+                        lFakturerat = lFakturerat * (-1)
+                        sBelopp = CStr(lFakturerat)
+                        iCounter = InStr(sBelopp, ",")
+                        If iCounter Then
+                            Mid(sBelopp, iCounter) = "."
+                        End If
+
+                        lSokText = lSokText & sBelopp & ", "
+
+                        lSokText = lSokText & CStr(9000) & ", "
+
+
+                        'AvstNr, AvstID, ExportID, InporttID
+
+                        lSokText = lSokText & "0,0,"
+
+                        lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                        'kassaFasta, beh
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & lBusiness_id & ", "
+
+                        lSokText = lSokText & "'Överföring Opus, Förändr fordran fk', "
+
+                        'Datum
+                        lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                        '"Överföring av betalningar"
+                        lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", 'Förändr fordran fk', '"
+                        lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                        ConnTemp.Execute(lSokText)
+                        lNextID = lNextID + 1
+
+                    End If
+
+                End If
+
+            End If
+
+            ' This is the write-off pair. lAvskr goes to 'Kundförlust, avskrivn' with Kod 3000,
+            ' and -lAvskr goes to the InternNo 320 account with Kod 9000, labelled
+            ' 'Patientarvode'. With the example numbers that gives 20 and -20.
+            If gsKund = "PTJC" Or gsKund = "PTJL" Then
+
+                lSokText = "Select ActorID as Business_ID From Business where businesslicenseid = " & RSavst.Fields("RID").Value
+                RSTemp = New ADODB.Recordset
+                RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                If RSTemp.Fields("Business_id").Value <> 0 Then
+                    lBusiness_id = RSTemp.Fields("Business_id").Value
+                Else
+                    lBusiness_id = 0
+                End If
+                RSTemp.Close()
+                RSTemp = Nothing
+
+                'Arvode 
+                lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+                lSokText = lSokText & "AccountName = '" & sKontoBenamning(8) & "'"
+                RSTemp = New ADODB.Recordset
+                RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                If RSTemp.Fields(0).Value <> 0 Then
+                    LSavstNr = RSTemp.Fields(0).Value
+                    RSTemp.Close()
+                    RSTemp = Nothing
+                    lSokText = "INSERT INTO TransReg" & _
+                           " ([TransID]" & _
+                           ",[Status] " & _
+                           ",[KvittoID]" & _
+                           ",[KontoID] " & _
+                           ",[Belopp] " & _
+                           ",[Kod] " & _
+                           ",[AvstamningsID] " & _
+                           ",[ExportID] " & _
+                           ",[ImportID]" & _
+                           ",[BehandlarID] " & _
+                           ",[Business_ID] " & _
+                           ",[Text] " & _
+                           ",[Datum] " & _
+                           ",[OverforingsID] " & _
+                           ",[KontoBenamning] " & _
+                           ",[Kvittointervall] " & _
+                           ",[Account_InternNo])" & _
+                           " VALUES( "
+
+                    lSokText = lSokText & Str(lNextID) & ", "
+
+                    lSokText = lSokText & "'Ö', "
+
+                    lSokText = lSokText & "0, "
+
+                    lSokText = lSokText & Str(LSavstNr) & ", "
+
+                    sBelopp = CStr(lAvskr)
+                    iCounter = InStr(sBelopp, ",")
+                    If iCounter Then
+                        Mid(sBelopp, iCounter) = "."
+                    End If
+
+                    lSokText = lSokText & sBelopp & ", "
+
+                    lSokText = lSokText & CStr(3000) & ", "
+
+                    'AvstNr, AvstID, ExportID, InporttID
+
+                    lSokText = lSokText & "0,0,"
+
+                    lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                    'kassaFasta, beh
+                    lSokText = lSokText & "0, "
+
+                    lSokText = lSokText & lBusiness_id & ", "
+
+                    Select Case gsKund
+                        Case "NO"
+                            lSokText = lSokText & "'Overføring, " & sKontoBenamning(8) & "', "
+                        Case Else
+                            lSokText = lSokText & "'Överföring Opus, " & sKontoBenamning(8) & "', "
+                    End Select
+
+                    'Datum
+                    lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                    '"Överföring av betalningar"
+                    lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", '" & sKontoBenamning(8) & "', '"
+                    lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                    ' The counter-row is written only when the main write-off row was executed, so
+                    ' the pair is either booked in full or not at all.
+                    If Not lAvskr = 0 And LSavstNr <> 0 Then
+                        ConnTemp.Execute(lSokText)
+                        lNextID = lNextID + 1
+
+                        'Arvode 
+                        lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+                        lSokText = lSokText & "InternNo = 320"
+                        RSTemp = New ADODB.Recordset
+                        RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                        If RSTemp.Fields(0).Value <> 0 Then
+                            LSavstNr = RSTemp.Fields(0).Value
+                        End If
+
+                        lSokText = "INSERT INTO TransReg" & _
+                               " ([TransID]" & _
+                               ",[Status] " & _
+                               ",[KvittoID]" & _
+                               ",[KontoID] " & _
+                               ",[Belopp] " & _
+                               ",[Kod] " & _
+                               ",[AvstamningsID] " & _
+                               ",[ExportID] " & _
+                               ",[ImportID]" & _
+                               ",[BehandlarID] " & _
+                               ",[Business_ID] " & _
+                               ",[Text] " & _
+                               ",[Datum] " & _
+                               ",[OverforingsID] " & _
+                               ",[KontoBenamning] " & _
+                               ",[Kvittointervall] " & _
+                               ",[Account_InternNo])" & _
+                               " VALUES( "
+
+                        lSokText = lSokText & Str(lNextID) & ", "
+
+                        lSokText = lSokText & "'Ö', "
+
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & Str(LSavstNr) & ", "
+
+                        vBelopp = -lAvskr
+                        sBelopp = CStr(vBelopp)
+                        iCounter = InStr(sBelopp, ",")
+                        If iCounter Then
+                            Mid(sBelopp, iCounter) = "."
+                        End If
+
+                        lSokText = lSokText & sBelopp & ", "
+
+                        lSokText = lSokText & CStr(9000) & ", "
+
+                        'AvstNr, AvstID, ExportID, InporttID
+
+                        lSokText = lSokText & "0,0,"
+
+                        lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                        'kassaFasta, beh
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & lBusiness_id & ", "
+
+                        Select Case gsKund
+                            Case "NO"
+                                lSokText = lSokText & "'Overføring, " & sKontoBenamning(8) & "', "
+                            Case Else
+                                lSokText = lSokText & "'Överföring Opus, " & sKontoBenamning(8) & "', "
+                        End Select
+
+                        'Datum
+                        lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                        '"Överföring av betalningar"
+                        lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", 'Patientarvode', '"
+                        lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                        ConnTemp.Execute(lSokText)
+                        lNextID = lNextID + 1
+
+                    End If
+
+                End If
+
+            End If
+
+            ' This is the central-payment pair. lKundFordr goes to 'Central betalning' with Kod
+            ' 3000, and -lKundFordr goes to the InternNo 320 account with Kod 9000. With the
+            ' example numbers that gives 180 and -180.
+            If gsKund = "PTJC" Or gsKund = "PTJL" Then
+
+                lSokText = "Select ActorID as Business_ID From Business where businesslicenseid = " & RSavst.Fields("RID").Value
+                RSTemp = New ADODB.Recordset
+                RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                If RSTemp.Fields("Business_id").Value <> 0 Then
+                    lBusiness_id = RSTemp.Fields("Business_id").Value
+                Else
+                    lBusiness_id = 0
+                End If
+                RSTemp.Close()
+                RSTemp = Nothing
+
+                'Arvode 
+                lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+                lSokText = lSokText & "AccountName = '" & sKontoBenamning(12) & "'"
+                RSTemp = New ADODB.Recordset
+                RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                If RSTemp.Fields(0).Value <> 0 Then
+                    LSavstNr = RSTemp.Fields(0).Value
+                    RSTemp.Close()
+                    RSTemp = Nothing
+
+                    lSokText = "INSERT INTO TransReg" & _
+                           " ([TransID]" & _
+                           ",[Status] " & _
+                           ",[KvittoID]" & _
+                           ",[KontoID] " & _
+                           ",[Belopp] " & _
+                           ",[Kod] " & _
+                           ",[AvstamningsID] " & _
+                           ",[ExportID] " & _
+                           ",[ImportID]" & _
+                           ",[BehandlarID] " & _
+                           ",[Business_ID] " & _
+                           ",[Text] " & _
+                           ",[Datum] " & _
+                           ",[OverforingsID] " & _
+                           ",[KontoBenamning] " & _
+                           ",[Kvittointervall] " & _
+                           ",[Account_InternNo])" & _
+                           " VALUES( "
+
+                    lSokText = lSokText & Str(lNextID) & ", "
+
+                    lSokText = lSokText & "'Ö', "
+
+                    lSokText = lSokText & "0, "
+
+                    lSokText = lSokText & Str(LSavstNr) & ", "
+
+                    sBelopp = CStr(lKundFordr)
+                    iCounter = InStr(sBelopp, ",")
+                    If iCounter Then
+                        Mid(sBelopp, iCounter) = "."
+                    End If
+
+                    lSokText = lSokText & sBelopp & ", "
+
+                    lSokText = lSokText & CStr(3000) & ", "
+
+                    'AvstNr, AvstID, ExportID, InporttID
+
+                    lSokText = lSokText & "0,0,"
+
+                    lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                    'kassaFasta, beh
+                    lSokText = lSokText & "0, "
+
+                    lSokText = lSokText & lBusiness_id & ", "
+
+                    Select Case gsKund
+                        Case "NO"
+                            lSokText = lSokText & "'Overføring, " & sKontoBenamning(12) & "', "
+                        Case Else
+                            lSokText = lSokText & "'Överföring Opus, " & sKontoBenamning(12) & "', "
+                    End Select
+
+                    'Datum
+                    lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                    '"Överföring av betalningar"
+                    lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", '" & sKontoBenamning(12) & "', '"
+                    lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                    ' As with the write-off pair, the counter-row depends on the main row having
+                    ' been executed.
+                    If Not lKundFordr = 0 And LSavstNr <> 0 Then
+                        ConnTemp.Execute(lSokText)
+                        lNextID = lNextID + 1
+
+                        'Arvode 
+                        lSokText = "SELECT ExternNo FROM Account WHERE Accounting_ID = '" & CStr(OpusGlobal.Instance().ActiveBusiness.BLID) & "' AND "
+                        lSokText = lSokText & "InternNo = 320"
+                        RSTemp = New ADODB.Recordset
+                        RSTemp.Open(lSokText, ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                        If RSTemp.Fields(0).Value <> 0 Then
+                            LSavstNr = RSTemp.Fields(0).Value
+                        End If
+
+                        lSokText = "INSERT INTO TransReg" & _
+                               " ([TransID]" & _
+                               ",[Status] " & _
+                               ",[KvittoID]" & _
+                               ",[KontoID] " & _
+                               ",[Belopp] " & _
+                               ",[Kod] " & _
+                               ",[AvstamningsID] " & _
+                               ",[ExportID] " & _
+                               ",[ImportID]" & _
+                               ",[BehandlarID] " & _
+                               ",[Business_ID] " & _
+                               ",[Text] " & _
+                               ",[Datum] " & _
+                               ",[OverforingsID] " & _
+                               ",[KontoBenamning] " & _
+                               ",[Kvittointervall] " & _
+                               ",[Account_InternNo])" & _
+                               " VALUES( "
+
+                        lSokText = lSokText & Str(lNextID) & ", "
+
+                        lSokText = lSokText & "'Ö', "
+
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & Str(LSavstNr) & ", "
+
+                        vBelopp = -lKundFordr
+                        sBelopp = CStr(vBelopp)
+                        iCounter = InStr(sBelopp, ",")
+                        If iCounter Then
+                            Mid(sBelopp, iCounter) = "."
+                        End If
+
+                        lSokText = lSokText & sBelopp & ", "
+
+                        lSokText = lSokText & CStr(9000) & ", "
+
+                        'AvstNr, AvstID, ExportID, InporttID
+
+                        lSokText = lSokText & "0,0,"
+
+                        lSokText = lSokText & RSavst.Fields(0).Value & ", "
+
+                        'kassaFasta, beh
+                        lSokText = lSokText & "0, "
+
+                        lSokText = lSokText & lBusiness_id & ", "
+
+                        Select Case gsKund
+                            Case "NO"
+                                lSokText = lSokText & "'Overføring, " & sKontoBenamning(12) & "', "
+                            Case Else
+                                lSokText = lSokText & "'Överföring Opus, " & sKontoBenamning(12) & "', "
+                        End Select
+
+                        'Datum
+                        lSokText = lSokText & "'" & VB6.Format(RSavst.Fields("Datum").Value, "yyyymmdd") & "', "
+
+                        '"Överföring av betalningar"
+                        lSokText = lSokText & RSavst.Fields("OverforingsID").Value & ", 'Patientarvode', '"
+                        lSokText = lSokText & Replace(RSavst.Fields("KvittoNr").Value & "", "'", "''") & "')"
+
+                        ConnTemp.Execute(lSokText)
+                        lNextID = lNextID + 1
+
+                    End If
+
+                End If
+
+            End If
+
+            ' The cursor advances only after every row for this reconciliation has been built. All
+            ' reconciliations share the one transaction, so a failure on a later row also undoes
+            ' the earlier ones.
+            RSavst.MoveNext()
+        Loop
+        RSavst.Close()
+
+        bExportEffekterat = True
+
+        ' The filter matches the initial SELECT. This point is reached only after the loop
+        ' finished without error, so a failed run leaves every row at overfort = 0 and a later run
+        ' picks them up again.
+        lSokText = "UPDATE sexport SET Overfort = 1 " & _
+                    "where Overfort = 0 AND " & _
+                    "RID = " & gsBusinessLicenseID
+
+        ConnOpus.Execute(lSokText)
+
+        'Slut transaktion
+        ConnTemp.CommitTrans()
+
+        ConnTemp.Close()
+        ConnTemp = Nothing
+
+        OngoingTransaction = False
+
+        RSavst = Nothing
+
+        fStartLANVIVIO = True
+        ' Set only on the success path.
+        bLaddaÖversikt = True
+
+        Exit Function
+
+ErrorHandler:
+        ' The rollback runs only once the transaction path has been entered. It undoes every
+        ' TransReg insert of the run. An error raised inside the loop occurs before any sexport
+        ' row is flagged.
+        If OngoingTransaction Then
+            ConnTemp.RollbackTrans()
+            OngoingTransaction = False
+        End If
+        Cursor.Current = System.Windows.Forms.Cursors.Default
+        Select Case Err.Number
+            ' For error 40009 the message shows the last SQL text built, to help locate the
+            ' failing statement. Any other error shows its number and description. In both cases
+            ' the result stays 0.
+            Case 40009
+                gsMsg = LoadResString(758) & vbCrLf & lSokText
+                MsgBox(gsMsg, CType(11, MsgBoxStyle), LoadResString(759))
+            Case Else
+                MsgBox(Str(Err.Number) & " " & Err.Description, CType(11, MsgBoxStyle), LoadResString(759))
+        End Select
+        Exit Function
+
+    End Function
+
+End Class
+End Namespace

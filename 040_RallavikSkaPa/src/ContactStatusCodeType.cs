@@ -1,0 +1,13 @@
+using Opus.DomainFramework;
+
+namespace Rallavik.SkaPa
+{
+    /// <summary>
+    /// Only the completed status is mapped.
+    /// </summary>
+    public enum ContactStatusCodeType
+    {
+        [SkaPaOpusValue("G", "G", "Genomförd")]
+        Completed,
+    }
+}

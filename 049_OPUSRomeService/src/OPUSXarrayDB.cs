@@ -1,0 +1,276 @@
+using System;
+using System.Data;
+
+namespace OPUS.Rome.Service
+{
+	/// <summary>
+	/// Grid array helper backed by a DataTable. Only indexing, appending, Clear, ReDim and
+	/// single-row delete touch the data. Most other members do nothing and return 0, null or
+	/// nothing.
+	/// </summary>
+	public class OPUSXarrayDB
+	{
+		#region constructors
+
+        public OPUSXarrayDB()
+        {
+			this._dataTable = new DataTable();
+        }
+
+		#endregion constructors
+        
+		#region methods
+
+		public object this[int iRow, int iCol]
+        {
+			get {return this._dataTable.Rows[iRow][iCol];}
+			set {this._dataTable.Rows[iRow][iCol] = value;} 
+        }
+
+		public DataColumn DataColumn(int iCol)
+		{
+			return this._dataTable.Columns[iCol];
+		}
+		
+		public DataRow DataRow(int iRow)
+		{
+			return this._dataTable.Rows[iRow];
+		}
+		
+		public virtual void Clear()
+        {
+			this._dataTable.Rows.Clear();
+        }
+
+		public virtual int AppendRows()
+        {
+            return AppendRows(1);
+        }
+		
+		/// <summary>
+		/// Always adds exactly one row whatever cRows is, and returns the new row's index. For
+		/// example, with 3 existing rows it returns 3.
+		/// </summary>
+		public virtual int AppendRows(int cRows)
+        {
+			this._dataTable.Rows.Add(this._dataTable.NewRow());
+			return this._dataTable.Rows.Count -1;
+        }
+		
+		/// <summary>
+		/// Adds an unnamed string column that defaults to "", and returns its index.
+		/// </summary>
+		public virtual int AppendColumn()
+        {
+			DataColumn dc = this._dataTable.Columns.Add();
+			dc.DataType = System.Type.GetType("System.String");
+            dc.DefaultValue = "";
+            return this._dataTable.Columns.IndexOf(dc);
+        }
+
+      	public virtual int AppendColumn(string colHeader, Type type, object defaultValue, int width)
+        {
+			DataColumn dc = this._dataTable.Columns.Add();
+			dc.Caption = colHeader;
+			dc.DataType = type;
+			dc.DefaultValue = defaultValue;
+			dc.ExtendedProperties.Add("Width",width);
+            return this._dataTable.Columns.IndexOf(dc);
+        }
+        
+        public virtual int AppendColumn( string colHeader, Type type, int width)
+        {
+			DataColumn dc = this._dataTable.Columns.Add();
+			dc.Caption = colHeader;
+            // The header also becomes the column name, so passing the same header twice throws
+            // DuplicateNameException.
+            dc.ColumnName = colHeader;
+            dc.DataType = type;
+			dc.ExtendedProperties.Add("Width",width);
+            dc.ExtendedProperties.Add("Visible", true);
+            return this._dataTable.Columns.IndexOf(dc);
+        }
+
+        /// <summary>
+        /// Replaces the table with a new one, which drops all existing rows. Row bounds are
+        /// ignored. Columns are named by their index, so ReDim(0,9,1,3) creates string columns "1",
+        /// "2" and "3".
+        /// </summary>
+        public virtual void ReDim(int rowLB, int rowUB, int columnLB, int columnUB)
+        {
+			this._dataTable = new DataTable();
+			for (int col = columnLB ; col <= columnUB ; col++)
+			{
+				DataColumn dc = this._dataTable.Columns.Add(col.ToString(), System.Type.GetType("System.String"));
+                dc.DefaultValue = "";
+            }
+        }
+
+		public virtual object Value
+        {
+			get{return null;}
+			set{}
+        }
+
+		public virtual DataTable DataTable
+		{
+			get{return this._dataTable;}
+		}
+
+		public virtual void QuickSort(int iRowStart, int iRowEnd, params object[] pp)
+        {
+        }
+
+		public virtual void Get(int iRow, int iColumn, ref object pVal)
+        {
+        }
+		
+		public virtual void Set(int iRow, int iColumn, object newVal)
+        {
+        }
+		
+		public virtual void AboutBox()
+        {
+        }
+
+		public virtual void Delete(short nDim, int index)
+        {
+        }
+
+		public virtual void Insert(short nDim, int index)
+        {
+        }
+
+		public virtual void LoadRows(object array)
+        {
+            LoadRows(array, true);
+        }
+
+		public virtual void LoadRows(object array, bool transpose)
+        {
+        }
+
+
+		public virtual int AppendColumns()
+        {
+            return AppendColumns(1);
+        }
+
+		public virtual int AppendColumns(int cColumns)
+        {
+			return 0;
+		}
+
+		public virtual int DeleteColumns(int iColumn)
+        {
+            return DeleteColumns(iColumn, 1);
+        }
+
+		public virtual int DeleteColumns(int iColumn, int cColumns)
+        {
+			return 0;
+		}
+
+		/// <summary>
+		/// Deletes only when iRow is inside the table and returns the number removed, 1 or 0. A
+		/// negative iRow still reaches RemoveAt and throws.
+		/// </summary>
+		public virtual int DeleteRows(int iRow)
+        {
+            if (_dataTable.Rows.Count >= iRow + 1)
+            {
+                _dataTable.Rows.RemoveAt(iRow);
+                return 1;
+            }
+            else
+                return 0;
+        }
+
+		public virtual int DeleteRows(int iRow, int cRows)
+        {
+			return 0;
+		}
+
+		public virtual int InsertColumns(int iColumn)
+        {
+            return InsertColumns(iColumn, 1);
+        }
+
+		public virtual int InsertColumns(int iColumn, int cColumns)
+        {
+			return 0;
+		}
+
+		public virtual int InsertRows(int iRow)
+        {
+            return InsertRows(iRow, 1);
+        }
+
+		public virtual int InsertRows(int iRow, int cRows)
+        {
+			return 0;
+		}
+
+		public virtual int Count
+        {
+			get
+            {
+				return this._dataTable.Rows.Count;
+			}
+		}
+
+		public virtual int LowerBound
+        {
+			get { return 0; }
+		}
+
+		/// <summary>
+		/// Equals Count, not Count - 1. With 3 rows it returns 3, one past the last valid index.
+		/// </summary>
+		public virtual int UpperBound
+        {
+			get { return this._dataTable.Rows.Count; }
+		}
+				
+		#endregion methods
+
+        #region fields
+        private DataTable _dataTable;
+        #endregion fields
+        
+        #region sub structures
+
+
+        public enum XCOMP
+        {
+            XCOMP_DEFAULT = 0,
+            XCOMP_EQ = 1,
+            XCOMP_LT,
+            XCOMP_LE,
+            XCOMP_GT,
+            XCOMP_GE,
+            XCOMP_NE
+            }
+        public enum XORDER
+        {
+            XORDER_ASCEND = 0,
+            XORDER_DESCEND
+            }
+        public enum XTYPE
+        {
+            XTYPE_DEFAULT = 0,
+            XTYPE_BOOLEAN,
+            XTYPE_BYTE,
+            XTYPE_CURRENCY,
+            XTYPE_DATE,
+            XTYPE_DOUBLE,
+            XTYPE_INTEGER,
+            XTYPE_LONG,
+            XTYPE_SINGLE,
+            XTYPE_STRING,
+            XTYPE_STRINGCASESENSITIVE,
+            XTYPE_NUMBER
+        }
+		#endregion sub structures
+	}
+}

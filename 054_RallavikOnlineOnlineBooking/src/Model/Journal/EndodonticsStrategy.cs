@@ -1,0 +1,23 @@
+namespace Rallavik.Online.OnlineBooking.Model.Journal
+{
+    /// <summary>
+    /// Always yields "ENDO". Status and culture are ignored.
+    /// </summary>
+    public class EndodonticsStrategy : IJournalGroupStrategy
+    {
+        public string Execute(string recordStatus, string culture)
+        {
+            return GetRecordGroup(culture);
+        }
+
+        public string Execute(string culture)
+        {
+            return GetRecordGroup(culture);
+        }
+
+        string GetRecordGroup(string culture)
+        {
+            return "ENDO";
+        }
+    }
+}

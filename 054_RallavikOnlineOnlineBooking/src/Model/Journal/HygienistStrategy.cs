@@ -1,0 +1,23 @@
+namespace Rallavik.Online.OnlineBooking.Model.Journal
+{
+    /// <summary>
+    /// Always yields "HYG". Status and culture are ignored.
+    /// </summary>
+    public class HygienistStrategy : IJournalGroupStrategy
+    {
+        public string Execute(string recordStatus, string culture)
+        {
+            return GetRecordGroup(culture);
+        }
+
+        public string Execute(string culture)
+        {
+            return GetRecordGroup(culture);
+        }
+
+        string GetRecordGroup(string culture)
+        {
+            return "HYG";
+        }
+    }
+}

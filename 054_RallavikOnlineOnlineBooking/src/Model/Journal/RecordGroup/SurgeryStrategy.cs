@@ -1,0 +1,23 @@
+namespace Rallavik.Online.OnlineBooking.Model.Journal.RecordGroup
+{
+    /// <summary>
+    /// Always yields "KIR". Status and culture are ignored.
+    /// </summary>
+    public class SurgeryStrategy : IJournalGroupStrategy
+    {
+        public string Execute(string recordStatus, string culture)
+        {
+            return GetRecordGroup(culture);
+        }
+
+        public string Execute(string culture)
+        {
+            return GetRecordGroup(culture);
+        }
+
+        string GetRecordGroup(string culture)
+        {
+            return "KIR";
+        }
+    }
+}

@@ -1,0 +1,7 @@
+using Microsoft.AspNetCore.SignalR;
+
+namespace Rallavik.Service.Infrastructure;
+
+public class CloudConnectHub : Hub<ICloudConnectHub>
+{
+}

@@ -1,0 +1,27 @@
+using Rallavik.Service.ApplicationServices.Interfaces;
+using Rallavik.Service.Domain.Features.XRay;
+
+namespace Rallavik.Service.Infrastructure.Xray;
+
+public class InvalidXRay : IXRay
+{
+    public string Id { get; set; }
+    public XRayType XRayType { get; set; }
+    public InvalidXRay()
+    {
+        XRayType = XRayType.Disabled;
+    }
+
+    public async Task<XRayPatient> GetPatient(string ssn, int? patientNumber)
+        => await Task.FromResult(new XRayPatient());
+
+
+    public async Task<XRayStudy> GetStudyById(XRayPatient patient, string uid)
+        => await Task.FromResult(new XRayStudy());
+
+    public bool IsEnabled()
+        => true;
+
+    public bool IsInstalled()
+        => false;
+}

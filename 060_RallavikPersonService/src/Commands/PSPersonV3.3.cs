@@ -1,0 +1,6 @@
+namespace Rallavik.PersonService.Commands
+{
+    public static partial class PSPersonV3
+    {
+    }
+}

@@ -1,0 +1,7 @@
+namespace Rallavik.Service.Wpf.Models
+{
+    public class ApplicationPort
+    {
+        public string Port { get; set; }
+    }
+}

@@ -1,0 +1,3 @@
+namespace OPUS.UI.General
+{
+}

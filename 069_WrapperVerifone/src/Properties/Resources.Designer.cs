@@ -1,0 +1,78 @@
+namespace WrapperVerifone.Properties {
+    [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0")]
+    [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+    [global::System.Runtime.CompilerServices.CompilerGeneratedAttribute()]
+    internal class Resources {
+        
+        private static global::System.Resources.ResourceManager resourceMan;
+        
+        private static global::System.Globalization.CultureInfo resourceCulture;
+        
+        [global::System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")]
+        internal Resources() {
+        }
+        
+        [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Advanced)]
+        internal static global::System.Resources.ResourceManager ResourceManager {
+            get {
+                if (object.ReferenceEquals(resourceMan, null)) {
+                    global::System.Resources.ResourceManager temp = new global::System.Resources.ResourceManager("WrapperVerifone.Properties.Resources", typeof(Resources).Assembly);
+                    resourceMan = temp;
+                }
+                return resourceMan;
+            }
+        }
+        
+        [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Advanced)]
+        internal static global::System.Globalization.CultureInfo Culture {
+            get {
+                return resourceCulture;
+            }
+            set {
+                resourceCulture = value;
+            }
+        }
+        
+        internal static string frmWrapperVerifone_Close {
+            get {
+                return ResourceManager.GetString("frmWrapperVerifone_Close", resourceCulture);
+            }
+        }
+        
+        internal static string frmWrapperVerifone_ErrorCallingTransaction {
+            get {
+                return ResourceManager.GetString("frmWrapperVerifone_ErrorCallingTransaction", resourceCulture);
+            }
+        }
+        
+        internal static string frmWrapperVerifone_Payment {
+            get {
+                return ResourceManager.GetString("frmWrapperVerifone_Payment", resourceCulture);
+            }
+        }
+        
+        internal static string frmWrapperVerifone_PaymentSuccess {
+            get {
+                return ResourceManager.GetString("frmWrapperVerifone_PaymentSuccess", resourceCulture);
+            }
+        }
+        
+        internal static string frmWrapperVerifone_Refund {
+            get {
+                return ResourceManager.GetString("frmWrapperVerifone_Refund", resourceCulture);
+            }
+        }
+        
+        internal static string frmWrapperVerifone_Terminal {
+            get {
+                return ResourceManager.GetString("frmWrapperVerifone_Terminal", resourceCulture);
+            }
+        }
+        
+        internal static string frmWrapperVerifone_TransactionRejected {
+            get {
+                return ResourceManager.GetString("frmWrapperVerifone_TransactionRejected", resourceCulture);
+            }
+        }
+    }
+}

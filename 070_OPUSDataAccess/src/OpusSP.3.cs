@@ -1,0 +1,353 @@
+#pragma warning disable 1591
+
+using System.Data.SqlClient;
+
+using OPUS.DataAccess;
+
+namespace OPUS.DataAccess
+{
+    internal partial class OpusSP
+    {
+        /// <summary>
+        /// The attribute repeats the procedure name and the same Opus71 2482 and 2515 values that
+        /// are passed to the SP constructor.
+        /// </summary>
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2482, OPUS.Main.OpusBuild.Max, OpusAppVer.Opus71, 2515)]
+        public SP SearchFreeWorkPeriodsBELSAVEL2515()
+        {
+            // The name must match the name in the CREATE PROCEDURE text assigned below.
+            SP s = new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, 2482, "Stored procdure used by the internet timebook to retrieve free timeslots", OpusAppVer.Opus71, 2515);
+
+// Setting 376 is matched at employee, business or enterprise level. ORDER BY Employee_ID DESC,
+// Business_ID DESC with TOP 1 picks the most specific row, because NULLs sort last in a descending
+// order: an employee row beats a business-wide row, which beats an enterprise row. If no list is
+// found or its value is below 1, every booking model usable on the web (create, change or cancel)
+// is allowed.
+s.CommandLine = @"CREATE PROCEDURE [dbo].[SearchFreeWorkPeriodsBELSAVEL](	@StartDate			DATETIME,
+											@EndDate			DATETIME,
+											@Weekdays			VARCHAR(MAX),
+											@EmployeeID			INT,
+											@BusinessID			INT,
+											@BookingModelIDs	VARCHAR(MAX) = NULL)
+	AS
+		BEGIN
+            IF (@StartDate > @EndDate) BEGIN
+                RAISERROR('@StartDate must be less than or equal to @EndDate', 11, 1);
+            END;
+
+		--By determining which bookingmodel filter applies		
+			DECLARE @BookingModels TABLE(BookingModel_ID INT);
+
+		--If no bookingmodels are specified, retrieve the bookingmodellists for the Employees, businesses and enterprises.		
+		--Otherwise use the specified bookingmodels		
+		IF @BookingModelIDs IS NULL
+			BEGIN	
+				--Determine which enterprises (if any) the specified business´s are members of (needed for the settings check)							
+				DECLARE @EnterPriseID INT = (SELECT Enterprise_ID FROM BusinessActor WHERE ActorID = @BusinessID AND Enterprise_ID IS NOT NULL);
+				--Get the bookingmodels from the settings. The SettingID for the internettimebooking lists is 376		
+				DECLARE @bookingModelListID INT = (						
+													SELECT TOP 1 SettingValue																			   
+													FROM RegSetting 														
+													WHERE Setting_ID = 376						 
+													AND ((Employee_ID = @EmployeeID AND Business_ID = @BusinessID)						
+															OR (Business_ID = @BusinessID AND Employee_ID IS NULL) 						
+															OR (Enterprise_ID = @EnterPriseID))
+													ORDER BY Employee_ID DESC,
+															Business_ID DESC
+													);
+
+					IF @bookingModelListID IS NULL OR @bookingModelListID < 1
+						BEGIN
+							INSERT INTO @BookingModels	
+								SELECT DISTINCT BookingModelID
+								FROM BookingModel
+								WHERE UseInCreateInWeb = 1 OR UseInCancelInWeb = 1 OR UseInChangeInWeb = 1;
+						END
+					ELSE
+						BEGIN
+							INSERT INTO @BookingModels	
+								SELECT DISTINCT BookingModel_ID
+								FROM lnkBookingModelList
+								WHERE BookingModelList_ID = @bookingModelListID;
+						END		
+                    END	
+			ELSE
+				BEGIN
+					INSERT INTO @BookingModels SELECT * FROM GetArrayList(@BookingModelIDs)
+				END;
+	
+			DECLARE @BookingPeriod TABLE(PeriodStart	SMALLDATETIME,
+										 PeriodEnd		SMALLDATETIME,
+										 Employee_ID	INT);
+
+		--Alla perioder som ligger på behandlaren.									
+		INSERT INTO @BookingPeriod (PeriodStart, PeriodEnd, Employee_ID) 
+		(
+		SELECT	CASE WHEN Period.PeriodStart > @StartDate 
+					 THEN PeriodStart
+					 ELSE @StartDate
+					 END,
+				CASE WHEN Period.PeriodEnd < @EndDate 
+					 THEN PeriodEnd
+					 ELSE @EndDate
+					 END,
+					 @EmployeeID
+		  FROM   dbo.Period 
+		  INNER JOIN dbo.BookingObject		ON dbo.Period.Booking_ID			= dbo.BookingObject.BookingID
+		  INNER JOIN dbo.BaseBookingObject	ON dbo.Period.Booking_ID			= dbo.BaseBookingObject.BaseBookingID
+		  WHERE period.Employee_ID			= @EmployeeID
+			AND BookingObject.STATUS		= 1 
+			AND BaseBookingObject.Busy		= 1 
+			AND 
+			(Period.PeriodStart BETWEEN @StartDate AND @EndDate --)) 
+			OR 
+			Period.PeriodEnd BETWEEN @StartDate AND @EndDate)
+			)
+			;
+	
+			DECLARE @SearchBookings TABLE
+							(	
+							PeriodStart		SMALLDATETIME,
+							PeriodEnd		SMALLDATETIME,
+							Resource_ID		INT,
+							Uniqueifier		INT NOT NULL IDENTITY(1,1),
+							UNIQUE CLUSTERED (Resource_ID, PeriodStart, PeriodEnd, Uniqueifier)
+							); 
+		--Alla bokningar som ligger på behandlarens resurser							
+		INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)	
+		(
+		SELECT  Booking.Start AS PeriodStart,
+				Booking.[End] AS PeriodEnd,
+				Booking.Resource_ID AS Resource_ID
+				FROM Booking
+				WHERE Booking.Resource_ID IN (SELECT Resource_ID 
+											FROM	lnkEmployeeResource 
+											WHERE	Employee_ID = @EmployeeID
+											)
+				AND Booking.STATUS = 1 
+				AND Booking.Busy = 1 
+				AND Booking.Start BETWEEN @StartDate AND @EndDate
+		);
+		
+		INSERT INTO @SearchBookings(PeriodStart, PeriodEnd, Resource_ID)		
+		(
+				SELECT  bookingPeriod.PeriodStart,
+						bookingPeriod.PeriodEnd,
+						lnk.Resource_ID
+						FROM @BookingPeriod AS bookingPeriod
+						JOIN lnkEmployeeResource AS lnk
+							ON lnk.Employee_ID = bookingPeriod.Employee_ID
+		);
+DECLARE @FreeResourceTime TABLE	
+							(
+							Resource_ID INT,				
+							StartDate		SMALLDATETIME,
+							EndDate			SMALLDATETIME,
+							Uniqueifier		INT NOT NULL IDENTITY(1,1),
+							UNIQUE CLUSTERED (Resource_ID, StartDate, EndDate, Uniqueifier)
+							);
+		--Leta upp alla luckor på resurserna		
+		INSERT INTO @FreeResourceTime(Resource_ID, StartDate, EndDate)					
+		(
+		SELECT  theStart.Resource_ID,
+				theStart.PeriodEnd AS StartDate, (
+												SELECT MIN(theEnd.PeriodStart)		 
+												FROM @SearchBookings AS theEnd																								
+												WHERE theEnd.Resource_ID    = theStart.Resource_ID																							
+												AND   theEnd.PeriodStart    > theStart.PeriodEnd																									
+												) AS EndDate																									
+		FROM @SearchBookings AS theStart																									
+		WHERE NOT EXISTS (SELECT *																								
+		FROM @SearchBookings AS After																								
+		WHERE theStart.Resource_ID = After.Resource_ID																							
+		  AND After.PeriodStart   <= theStart.PeriodEnd																							
+		  AND After.PeriodEnd      > theStart.PeriodEnd)																						
+
+		UNION
+
+		SELECT  Resource_ID,
+				@StartDate, 
+				MIN(PeriodStart) 
+				FROM @SearchBookings 
+				GROUP BY Resource_ID 
+				HAVING @StartDate >= MIN(PeriodStart)
+		);
+				
+		UPDATE @FreeResourceTime 
+		SET  EndDate = @EndDate 
+		WHERE EndDate IS NULL ; 
+		
+		INSERT INTO @FreeResourceTime(Resource_ID, StartDate, EndDate)				
+				SELECT  Resource_ID,
+						@StartDate AS StartDate,
+						MIN(bookings.PeriodStart) AS EndDate
+						FROM @SearchBookings as bookings
+						GROUP BY Resource_ID;
+				
+		INSERT INTO @FreeResourceTime(Resource_ID, StartDate, EndDate)				
+				SELECT  Resource_ID,
+						@StartDate AS StartDate,
+						@EndDate AS EndDate
+						FROM lnkEmployeeResource AS lnk
+						WHERE lnk.Employee_ID = @EmployeeID AND NOT EXISTS(
+							SELECT 1 FROM @SearchBookings WHERE (PeriodStart >= @StartDate OR PeriodEnd <= @EndDate) AND Resource_ID = lnk.Resource_ID
+						) 
+						GROUP BY Resource_ID;
+						
+
+		DELETE FROM @FreeResourceTime WHERE StartDate = EndDate;
+
+		DECLARE @WorkPeriods TABLE
+							(
+							Employee_ID		INT,
+							Business_ID		INT,
+							Resource_ID		INT,
+							PeriodStart		SMALLDATETIME,
+							PeriodEnd		SMALLDATETIME
+							);
+		--Slå samman alla arbetstider						
+		INSERT INTO @WorkPeriods(Employee_ID, Business_ID, Resource_ID, PeriodStart, PeriodEnd)
+				SELECT DISTINCT	Employee_ID, Business_ID, Resource_ID, PeriodStart, PeriodEnd
+						FROM	WorkPeriod
+						WHERE	Employee_ID = @EmployeeID 
+								AND Business_ID = @BusinessID
+								AND Resource_ID IN (SELECT Resource_ID FROM @FreeResourceTime)
+								AND (PeriodStart BETWEEN @StartDate AND @EndDate
+								OR	 PeriodEnd BETWEEN @StartDate AND @EndDate
+								OR	 @StartDate BETWEEN PeriodStart AND PeriodEnd
+								OR	  @EndDate BETWEEN PeriodStart AND PeriodEnd)
+								AND	Status = 1;
+								
+DECLARE @FreeEmployeeTimeInWP TABLE
+							  (
+							  Employee_ID		INT,
+							  Business_ID		INT,
+							  Resource_ID		INT,
+							  StartDate			SMALLDATETIME,
+							  EndDate			SMALLDATETIME
+							  );
+		--Ta bort alla behandlarluckor som inte är inom arbetstid, blir flera rader om man har arbetstid på flera resurser						  
+		INSERT INTO @FreeEmployeeTimeInWP(Employee_ID, Business_ID, Resource_ID, StartDate, EndDate)
+				(
+				--WP completely in FT						
+				SELECT	WP.Employee_ID, WP.Business_ID, WP.Resource_ID, WP.PeriodStart, WP.PeriodEnd
+						FROM			@FreeResourceTime	AS FET
+						CROSS JOIN		@WorkPeriods		AS WP				
+						WHERE	FET.Resource_ID			= WP.Resource_ID
+						AND		WP.PeriodStart			BETWEEN FET.StartDate AND FET.EndDate
+						AND		WP.PeriodEnd			BETWEEN FET.StartDate AND FET.EndDate
+	
+				UNION
+				
+				--FT completely in WP						
+				SELECT	WP.Employee_ID, WP.Business_ID, WP.Resource_ID, FET.StartDate, FET.EndDate
+						FROM			@FreeResourceTime	AS FET
+						CROSS JOIN		@WorkPeriods		AS WP
+						WHERE FET.Resource_ID	= WP.Resource_ID
+						AND FET.StartDate		BETWEEN WP.PeriodStart AND WP.PeriodEnd
+						AND FET.EndDate			BETWEEN WP.PeriodStart AND WP.PeriodEnd
+
+				UNION
+				
+				--FT end of WP						
+				SELECT	WP.Employee_ID, WP.Business_ID, WP.Resource_ID, FET.StartDate, WP.PeriodEnd AS EndDate
+						FROM			@FreeResourceTime	AS FET						
+						CROSS JOIN		@WorkPeriods		AS WP
+						WHERE FET.Resource_ID	= WP.Resource_ID
+						AND FET.StartDate		BETWEEN	WP.PeriodStart AND WP.PeriodEnd
+						AND FET.EndDate			> WP.PeriodEnd
+						AND FET.StartDate		<> WP.PeriodEnd
+	
+				UNION
+
+				--FT begining of WP				
+				SELECT	WP.Employee_ID, WP.Business_ID, WP.Resource_ID, WP.PeriodStart AS StartDate, FET.EndDate
+						FROM			@FreeResourceTime	AS FET
+						CROSS JOIN		@WorkPeriods		AS WP
+						WHERE FET.Resource_ID	= WP.Resource_ID
+						AND FET.EndDate			BETWEEN WP.PeriodStart AND WP.PeriodEnd
+						AND FET.StartDate		< WP.PeriodStart
+						AND FET.EndDate			<> WP.PeriodStart
+	);
+		
+DECLARE @BELSAVELTimeSlots TABLE
+					(
+					EmployeeID			INT,
+					BusinessID			INT,
+					ResourceID			INT,
+					PreblockID			INT,
+					PeriodStart			SMALLDATETIME,
+					PeriodEnd			SMALLDATETIME,
+					AllowAllReschedule	BIT
+					);
+			INSERT INTO @BELSAVELTimeSlots(EmployeeID, BusinessID, ResourceID, PreblockID, PeriodStart, PeriodEnd, AllowAllReschedule)
+					(
+					SELECT	a.Employee_ID,
+							a.Business_ID,
+							a.Resource_ID,
+							p.PreblockID,
+							CASE WHEN a.StartDate >= p.Start THEN a.StartDate ELSE p.Start END AS TimeSlotStart,
+							CASE WHEN a.EndDate <= p.[End] THEN a.EndDate ELSE p.[End] END AS TimeSlotEnd,
+							p.AllowAllReschedule
+							FROM @FreeEmployeeTimeInWP AS a
+						INNER JOIN Preblock AS p 
+							ON a.Business_ID		= p.Business_ID
+							AND a.Employee_ID		= p.Employee_ID
+							AND a.Resource_ID		= p.Resource_ID
+							WHERE (a.StartDate		BETWEEN p.Start AND p.[End] OR a.EndDate BETWEEN p.Start AND p.[End]
+							OR		p.Start			BETWEEN a.EndDate AND a.StartDate	OR p.[End] BETWEEN a.StartDate AND a.EndDate)
+							AND p.PreblockType  = 7
+					);
+				
+			DECLARE @PreblockBookingModels TABLE
+									   (
+									   PreblockModelId	INT,
+									   BookingModelId	INT
+									   );
+			INSERT INTO @PreblockBookingModels
+			SELECT Preblock_ID, bm.BookingModelID
+			FROM lnkPreblockBookingCategory AS lnk
+			JOIN bookingmodel as bm
+				ON bm.BookingCategory_GUID = lnk.BookingCategory_GUID
+				JOIN bookingcategory bc
+					ON bc.BookingCategoryGUID = lnk.BookingCategory_GUID
+			WHERE Preblock_Id IN (SELECT DISTINCT PreblockID FROM @BELSAVELTimeSlots)
+				AND lnk.AllowItem = 1
+				AND bc.DemandCustomer = 1
+				AND (bm.UseInCreateInWeb = 1 OR bm.UseInChangeInWeb = 1 OR bm.UseInCancelInWeb = 1); 
+			
+			DECLARE @excludeCategories TABLE(preblockId INT, bookingCategoryId UNIQUEIDENTIFIER);
+
+			INSERT INTO @excludeCategories
+				SELECT Preblock_ID, BookingCategory_GUID
+				FROM lnkPreblockBookingCategory AS lnk
+				WHERE
+				Preblock_Id IN (SELECT DISTINCT PreblockID FROM @BELSAVELTimeSlots)
+				AND lnk.AllowItem = 0;
+				
+			DECLARE @includeCategories TABLE (preblockId INT, categoryId UNIQUEIDENTIFIER);
+			INSERT INTO @includeCategories 
+				SELECT t.preblockId, BookingCategoryGUID FROM BookingCategory CROSS JOIN (SELECT distinct preblockId FROM @excludeCategories) AS t 
+				WHERE bookingcategory.DemandCustomer = 1
+				EXCEPT  
+				select * from @excludeCategories; 
+
+			INSERT INTO @PreblockBookingModels
+				SELECT preblockId, 
+					bm.BookingModelID 
+					FROM @includeCategories AS t
+					JOIN BookingModel AS bm ON 
+					(t.categoryId = bm.BookingCategory_GUID OR bm.BookingCategory_GUID IS NULL) 
+					WHERE (bm.UseInCreateInWeb = 1 OR bm.UseInChangeInWeb = 1 OR bm.UseInCancelInWeb = 1) 
+					AND bm.BookingModelID IN (SELECT * FROM @BookingModels);
+
+			SELECT DISTINCT EmployeeID, BusinessID, ResourceID, PeriodStart, PeriodEnd, BookingModelId, belsavel.AllowAllReschedule
+			FROM @BELSAVELTimeSlots AS belsavel
+			JOIN @PreblockBookingModels AS pre
+				ON pre.PreblockModelId = belsavel.PreblockID
+		END";
+            
+return(s);
+ }
+}
+}

@@ -1,0 +1,16 @@
+namespace OPUS.DataAccess
+{
+    using OPUS.Main;
+
+    internal partial class OpusUpdate
+    {
+        /// <summary>
+        /// Writes predefined Setting row 300.
+        /// </summary>
+        [OpusDB(1982, OpusAppVer.Opus71, 1982, OpusBuild.All)]
+        public void Update1982()
+        {
+            this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["Setting"], 300, true);
+        }
+    }
+}

@@ -1,0 +1,15 @@
+namespace OPUS.DataAccess
+{
+    using OPUS.Main;
+
+    internal partial class OpusUpdate
+    {
+        /// <summary>
+        /// Empty step that only keeps build 1960 in the sequence.
+        /// </summary>
+        [OpusDB(1960, OpusAppVer.Opus70, 1960, OpusBuild.All)]
+        public void Update1960()
+        {
+        }
+    }
+}

@@ -1,0 +1,692 @@
+using System.Linq;
+using OPUS.Main;
+using OPUS.BusinessLogic;
+using OPUS.BusinessLogic.Business;
+using System.Text;
+
+namespace OPUS.DataAccess
+{
+    partial class OpusUpdate
+    {
+        /// <summary>
+        /// The step number is passed as both the first and third attribute arguments. Steps that
+        /// add an OpusBuild argument, such as FEPublic or FourComplete, are meant only for that
+        /// product edition.
+        /// </summary>
+        [OpusDB(2465, OpusAppVer.Opus71, 2465)]
+        public void Update2465()
+        {
+            // Every column here is created only when it is missing. That way, running the step on
+            // a database that already has some of the columns does not try to add them twice.
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "Guardian2Name"))
+                DM.CreateField("Announcement", "Guardian2Name");
+
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "Guardian2PersonalNo"))
+                DM.CreateField("Announcement", "Guardian2PersonalNo");
+
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "Guardian2Address"))
+                DM.CreateField("Announcement", "Guardian2Address");
+
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "Guardian2City"))
+                DM.CreateField("Announcement", "Guardian2City");
+
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "Guardian2PostalCode"))
+                DM.CreateField("Announcement", "Guardian2PostalCode");
+
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "Guardian2Address2"))
+                DM.CreateField("Announcement", "Guardian2Address2");
+        }
+
+        [OpusDB(2466, OpusAppVer.Opus71, 2466)]
+        public void Update2466()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "CAT", "TerminalType"))
+                DM.CreateField("CAT", "TerminalType");
+        }
+
+        [OpusDB(2467, OpusAppVer.Opus71, 2467)]
+        public void Update2467()
+        {
+        }
+
+        [OpusDB(2468, OpusAppVer.Opus71, 2468)]
+        public void Update2468()
+        {
+            // The column is dropped before the view and procedures are recreated. If they were
+            // rebuilt first, their definitions would still refer to a column that is gone a moment
+            // later.
+            if (DM.ObjectExist(ObjectType.Column, "BookingModelObject", "AllowModelLessReschedule"))
+                DM.DeleteField("BookingModelObject", "AllowModelLessReschedule");
+
+            DM.CreateView("BookingModel");
+            DM.CreateSP("InsertBookingModel");
+            DM.CreateSP("UpdateBookingModel");
+
+            // Both AllowAllReschedule columns must exist before the four procedures below are
+            // rebuilt, since those procedures are recreated in the same step.
+            if (!DM.ObjectExist(ObjectType.Column, "PreblockModel", "AllowAllReschedule"))
+                DM.CreateField("PreblockModel", "AllowAllReschedule");
+
+            if (!DM.ObjectExist(ObjectType.Column, "Preblock", "AllowAllReschedule"))
+                DM.CreateField("Preblock", "AllowAllReschedule");
+
+            DM.CreateSP("InsertPreblockModel");
+            DM.CreateSP("UpdatePreblockModel");
+            DM.CreateSP("InsertPreblock");
+            DM.CreateSP("UpdatePreblock");
+        }
+
+        [OpusDB(2469, OpusAppVer.Opus71, 2469)]
+        public void Update2469()
+        {
+            DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
+        }
+
+        [OpusDB(2470, OpusAppVer.Opus71, 2470)]
+        public void Update2470()
+        {
+        }
+
+        [OpusDB(2471, OpusAppVer.Opus71, 2471)]
+        public void Update2471()
+        {
+            DM.CreateSP("GetRegSetting");
+        }
+
+        [OpusDB(2475, OpusAppVer.Opus71, 2475)]
+        public void Update2475()
+        {
+        }
+
+        [OpusDB(2476, OpusAppVer.Opus71, 2476, OpusBuild.FEPublic)]
+        public void Update2476()
+        {
+        }
+
+        [OpusDB(2477, OpusAppVer.Opus71, 2477, OpusBuild.FEPublic)]
+        public void Update2477()
+        {
+
+        }
+
+        [OpusDB(2478, OpusAppVer.Opus71, 2478, OpusBuild.FEPublic)]
+        public void Update2478()
+        {
+        }
+
+        [OpusDB(2479, OpusAppVer.Opus71, 2479, OpusBuild.FEPublic)]
+        public void Update2479()
+        {
+        }
+
+        [OpusDB(2481, OpusAppVer.Opus71, 2481)]
+        public void Update2481()
+        {
+        }
+
+        [OpusDB(2482, OpusAppVer.Opus71, 2482)]
+        public void Update2482()
+        {
+            DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
+        }
+
+        [OpusDB(2483, OpusAppVer.Opus71, 2483, OpusBuild.FourComplete)]
+        public void Update2483()
+        {
+            // For a table check, the table name is given as both arguments.
+            if (!DM.ObjectExist(ObjectType.Table, "ICD10Diagnosis", "ICD10Diagnosis"))
+                DM.CreateTable("ICD10Diagnosis");
+
+            // The culture goes to the constructor and LoginInfo is set through the initializer, so
+            // the supply functions use the same login and database culture as this update.
+            Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
+            // The ICD10Diagnosis table is created just above, so it is in place before these
+            // supply functions run.
+            supply.SpecialFunctionUpdateICD10();
+            supply.SpecialFunctionUpdateICD10Diagnosis();
+        }
+
+        [OpusDB(2484, OpusAppVer.Opus71, 2484, OpusBuild.FourComplete)]
+        public void Update2484()
+        {
+            if (!DM.ObjectExist(ObjectType.Table, "HealthEArchiveFi", "HealthEArchiveFi"))
+                DM.CreateTable("HealthEArchiveFi");
+
+            if (!DM.ObjectExist(ObjectType.Table, "JournalEArchiveFi", "JournalEArchiveFi"))
+                DM.CreateTable("JournalEArchiveFi");
+        }
+
+        [OpusDB(2485, OpusAppVer.Opus71, 2485)]
+        public void Update2485()
+        {
+            Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
+            supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.Insert);
+            supply.SpecialFunctionUpdatePlannedCompleted(eSpecialFunctionUpdateOption.Insert);
+
+            // The whole insert is wrapped in IF EXISTS, so nothing happens when that treatment
+            // list is not present. Each string piece ends with a space or "\n" so SQL tokens stay
+            // apart once joined.
+            StringBuilder sqlTreatmentList = new StringBuilder();
+            sqlTreatmentList.Append("IF EXISTS (SELECT * \n");
+            sqlTreatmentList.Append("           FROM   TreatmentList \n");
+            sqlTreatmentList.Append("           WHERE  TreatmentListGUID = '34BB902A-2A76-4392-BDDF-617B30A0EC4B') \n");
+            sqlTreatmentList.Append("  BEGIN \n");
+            sqlTreatmentList.Append("      INSERT INTO lnkTreatmentList \n");
+            sqlTreatmentList.Append("                  (TreatmentList_GUID, \n");
+            sqlTreatmentList.Append("                   Treatment_GUID, \n");
+            sqlTreatmentList.Append("                   Priority) \n");
+            sqlTreatmentList.Append("      SELECT '34BB902A-2A76-4392-BDDF-617B30A0EC4B', \n");
+            sqlTreatmentList.Append("             TreatmentGUID, \n");
+            // Every linked treatment gets the same fixed Priority value of 2018.
+            sqlTreatmentList.Append("             2018 \n");
+            // The rows come from a SELECT on Treatment, not from literal values. A listed GUID
+            // with no matching Treatment row is skipped instead of producing a dangling link.
+            sqlTreatmentList.Append("      FROM   Treatment \n");
+            sqlTreatmentList.Append("      WHERE  TreatmentGUID IN ( '6413F61D-09FA-48D5-84D2-2912B2291A3E', 'CB43A68D-6237-49F1-8C3B-C21DF0F46CE9', \n");
+            sqlTreatmentList.Append("                                'DF4BEB60-A0B6-414A-B78D-10EA1CEC7865', '5C8F9F4A-AF0A-43B3-BB3E-E132AC85399F', \n");
+            sqlTreatmentList.Append("                                '9C8CF318-E326-47E1-846B-B3A578D14164', 'F40C5A81-6BF5-403B-8486-3E0F80C93688', \n");
+            sqlTreatmentList.Append("                                'A918FA1C-4056-46FC-AB5F-7631CC606DCE', 'A7382776-35B6-4F6E-B1AA-7D03808EF3CA', \n");
+            sqlTreatmentList.Append("                                'CC3D822A-A671-4E18-A680-71BA55F15527', 'AA06E119-6132-44C4-BAA4-96327D392BB2' ) \n");
+            sqlTreatmentList.Append("  END ");
+
+            MSSQLDM.ExecuteSQL(sqlTreatmentList.ToString());
+        }
+
+        [OpusDB(2486, OpusAppVer.Opus71, 2486)]
+        public void Update2486()
+        {
+            // Only values that do not read as numbers are replaced, and existing numeric values
+            // are kept. ISNUMERIC returns 0 for NULL, so a NULL value is also replaced. It returns
+            // 1 for forms such as '1e5', so those stay as they are.
+            MSSQLDM.ExecuteSQL("UPDATE RegSetting SET SettingValue = 48 WHERE ISNUMERIC(SettingValue) = 0 AND Setting_ID = 294");
+            MSSQLDM.ExecuteSQL("UPDATE RegSetting SET SettingValue = 30 WHERE ISNUMERIC(SettingValue) = 0 AND Setting_ID = 296");
+        }
+
+        [OpusDB(2487, OpusAppVer.Opus71, 2487, OpusBuild.FEPublic)]
+        public void Update2487()
+        {
+            if (!DM.ObjectExist(ObjectType.Table, "PRIVILIXService", "LastImportedDate"))
+                DM.CreateField("PRIVILIXService", "LastImportedDate");
+
+            if (!DM.ObjectExist(ObjectType.Table, "AnnouncementArea", "LastImportedDate"))
+                DM.CreateField("AnnouncementArea", "LastImportedDate");
+        }
+
+        [OpusDB(2488, OpusAppVer.Opus71, 2488)]
+        public void Update2488()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 401, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 402, true);
+        }
+
+        [OpusDB(2489, OpusAppVer.Opus71, 2489)]
+        public void Update2489()
+        {
+            // Each statement moves one treatment to a new Insurance2 and clears Insurance3. If a
+            // TreatmentGUID has no row, the statement changes nothing and raises no error.
+            MSSQLDM.ExecuteSQL("UPDATE Treatment SET Insurance2_GUID = 'E34BBDBB-11F0-4C55-9561-2DF699FB96C6', Insurance3_GUID = NULL WHERE TreatmentGUID = '0026B591-006C-4BF4-8CF8-E56E04DDACDF'");
+            MSSQLDM.ExecuteSQL("UPDATE Treatment SET Insurance2_GUID = '321B0178-B77E-40A8-836D-912C7F1C3D3B', Insurance3_GUID = NULL WHERE TreatmentGUID = '2C99CA75-E0DF-41C7-B1D3-738C14629C88'");
+            MSSQLDM.ExecuteSQL("UPDATE Treatment SET Insurance2_GUID = '21219BA2-3F34-4E4D-A6C5-81D12E73234C', Insurance3_GUID = NULL WHERE TreatmentGUID = '85001889-468F-4D60-B858-9DD35B7401AF'");
+            MSSQLDM.ExecuteSQL("UPDATE Treatment SET Insurance2_GUID = 'FDFA48BB-7CEF-4D1B-B49E-FF88138BCEE8', Insurance3_GUID = NULL WHERE TreatmentGUID = '42DB052B-6E3A-4A4D-835E-CA449DD4EEC6'");
+            MSSQLDM.ExecuteSQL("UPDATE Treatment SET Insurance2_GUID = 'B46ED6B9-9683-4181-8CDB-BB174D4856C4', Insurance3_GUID = NULL WHERE TreatmentGUID = '2EA4AB3B-C0E5-4A2E-B639-D5DA3A41F2C9'");
+            MSSQLDM.ExecuteSQL("UPDATE Treatment SET Insurance2_GUID = 'D5E57DAC-1032-4AB0-AF9F-3428DFA217DA', Insurance3_GUID = NULL WHERE TreatmentGUID = '1D81500F-4199-4ABA-924D-3C06BB209329'");
+        }
+
+        [OpusDB(2490, OpusAppVer.Opus71, 2490, OpusBuild.FEPublic)]
+        public void Update2490()
+        {
+            DM.CreateSP("InsertPatientNo");
+        }
+
+        [OpusDB(2491, OpusAppVer.Opus71, 2491, OpusBuild.FEPublic)]
+        public void Update2491()
+        {
+        }
+
+        [OpusDB(2492, OpusAppVer.Opus71, 2492)]
+        public void Update2492()
+        {
+            MSSQLDM.ExecuteSQL("UPDATE Setting SET DefaultValue = NULL WHERE SettingId IN (162, 163)");
+        }
+
+        [OpusDB(2493, OpusAppVer.Opus71, 2493)]
+        public void Update2493()
+        {
+            // Only patients with a RevDate inside the inclusive date range and a birth year of
+            // 1996 or later are affected. A NULL RevDate or BirthDate fails the test, so those
+            // patients are left alone. If RevDate carries a time of day, the range stops at
+            // midnight at the start of the end date.
+            string sql = "UPDATE SePatientActor SET PatientClass = 4 WHERE ActorID IN " +
+                " ( SELECT Actorid" +
+                "   FROM Patient" +
+                "   WHERE RevDate BETWEEN '2018-01-01' AND '2018-01-25'" +
+                "   AND YEAR(BirthDate) >= 1996 ) ";
+
+            MSSQLDM.ExecuteSQL(sql);
+        }
+
+        [OpusDB(2500, OpusAppVer.Opus71, 2500)]
+        public void Update2500()
+        {
+        }
+
+        [OpusDB(2501, OpusAppVer.Opus71, 2501, OpusBuild.FourComplete)]
+        public void Update2501()
+        {
+            if (!DM.ObjectExist(ObjectType.Table, "JournalEArchiveFi", "TreatmentPlanStatus"))
+                DM.CreateField("JournalEArchiveFi", "TreatmentPlanStatus");
+        }
+
+        [OpusDB(2502, OpusAppVer.Opus71, 2502)]
+        public void Update2502()
+        {
+            // The setting's type is changed, and then all registered values for setting 388 are
+            // removed. The two statements do not depend on each other's order.
+            MSSQLDM.ExecuteSQL("UPDATE Setting SET SettingType = 1 WHERE SettingID = 388");
+            MSSQLDM.ExecuteSQL("DELETE FROM RegSetting WHERE Setting_ID = 388");
+        }
+
+        [OpusDB(2507, OpusAppVer.Opus71, 2507)]
+        public void Update2507()
+        {
+            MSSQLDM.ExecuteSQL("UPDATE Treatment SET Insurance2_GUID = '1B086FD6-FBAC-4773-84FD-810A5876019F', Insurance3_GUID = NULL WHERE TreatmentGUID = '3B3646C9-A971-4D86-B4F1-2C535F9A61D3'");
+            MSSQLDM.ExecuteSQL("UPDATE Treatment SET Insurance2_GUID = 'E568862F-2762-4342-AB3C-9A43F1B93CF2', Insurance3_GUID = NULL WHERE TreatmentGUID = 'C2BA2C90-ABBA-4688-B4E7-6E3746585808'");
+        }
+
+        [OpusDB(2508, OpusAppVer.Opus71, 2508)]
+        public void Update2508()
+        {
+        }
+
+        [OpusDB(2509, OpusAppVer.Opus71, 2509)]
+        public void Update2509()
+        {
+            // For an int-based enum, GetHashCode returns the member's underlying integer. This
+            // passes the numeric id of HealthAssessment.
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.HealthAssessment.GetHashCode(), true);
+        }
+
+        [OpusDB(2510, OpusAppVer.Opus71, 2510, OpusBuild.FourComplete)]
+        public void Update2510()
+        {
+           if (!DM.ObjectExist(ObjectType.Column, "JournalEArchiveFi", "Surface"))
+               DM.CreateField("JournalEArchiveFi", "Surface");
+        }
+
+        [OpusDB(2511, OpusAppVer.Opus71, 2511, OpusBuild.FEPublic)]
+        public void Update2511()
+        {
+        }
+
+        [OpusDB(2512, OpusAppVer.Opus71, 2512)]
+        public void Update2512()
+        {
+            // The column is added before the employee views and procedures are recreated below, so
+            // those objects are rebuilt after the table change.
+            if (!DM.ObjectExist(ObjectType.Column, "EmployeeActor", "NationalRegistryId"))
+                DM.CreateField("EmployeeActor", "NationalRegistryId");
+
+            DM.CreateView("EmployeeSimple");
+            DM.CreateView("Employee");
+            DM.CreateSP("SelectEmployeeByID");
+            DM.CreateSP("UpdateEmployee");
+        }
+
+        [OpusDB(2513, OpusAppVer.Opus71, 2513, OpusBuild.FEPublic)]
+        public void Update2513()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "AnnouncementArea", "Description"))
+                DM.CreateField("AnnouncementArea", "Description");
+
+            if (!DM.ObjectExist(ObjectType.Column, "NoPatientActor", "ImportedFromPRIVILIX"))
+                DM.CreateField("NoPatientActor", "ImportedFromPRIVILIX");
+
+            if (!DM.ObjectExist(ObjectType.Column, "NoPatientActor", "SchoolDistrictDescription"))
+                DM.CreateField("NoPatientActor", "SchoolDistrictDescription");
+
+            // The Patient view is recreated after the new NoPatientActor columns, so it is rebuilt
+            // on the changed table.
+            DM.CreateView("Patient");
+        }
+
+        [OpusDB(2514, OpusAppVer.Opus71, 2514)]
+        public void Update2514()
+        {
+            UpdateExistingColumn("InvoicePaymentRecord", "CustomerAddress");
+        }
+
+        [OpusDB(2515, OpusAppVer.Opus71, 2515)]
+        public void Update2515()
+        {
+            DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
+        }
+
+        [OpusDB(2516, OpusAppVer.Opus71, 2516, OpusBuild.FourCommunity)]
+        public void Update2516()
+        {
+            DM.CreateSP("Createpedstatistics");
+        }
+
+        [OpusDB(2517, OpusAppVer.Opus71, 2517, OpusBuild.FEPublic)]
+        public void Update2517()
+        {
+            StringBuilder sql = new StringBuilder();
+            // If setting 27 has no RegSetting row, the subquery yields NULL, the comparison is not
+            // true and nothing is deleted. More than one row for that setting makes the subquery
+            // raise an error.
+            sql.AppendLine("IF (SELECT SettingValue FROM RegSetting WHERE Setting_ID = 27) = 1 ");
+            sql.AppendLine("BEGIN ");
+            sql.AppendLine("    -- Delete if private sector ");
+            // The registration row that refers to the service is removed before the service row
+            // itself, so no RegExternalService row is left pointing at a deleted service.
+            sql.AppendLine("    DELETE FROM RegExternalService WHERE ExternalService_GUID = 'EC9B6B4F-3129-4FE6-B97F-E6D099E62356' ");
+            sql.AppendLine("    DELETE FROM ExternalService WHERE ExternalServiceGUID = 'EC9B6B4F-3129-4FE6-B97F-E6D099E62356' ");
+            sql.AppendLine("END ");
+
+            MSSQLDM.ExecuteSQL(sql.ToString());
+        }
+
+        [OpusDB(2518, OpusAppVer.Opus71, 2518, OpusBuild.FEPublic)]
+        public void Update2518()
+        {
+            // Dropping and re-adding gives the column its current definition. Any values stored in
+            // it are discarded. After the drop, the second check always finds the column missing.
+            if (DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "ScheduledTime"))
+                DM.DeleteField("PRIVILIXService", "ScheduledTime");
+
+            if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "ScheduledTime"))
+                DM.CreateField("PRIVILIXService", "ScheduledTime");
+        }
+
+        [OpusDB(2519, OpusAppVer.Opus71, 2519)]
+        public void Update2519()
+        {
+        }
+
+        [OpusDB(2520, OpusAppVer.Opus71, 2520)]
+        public void Update2520()
+        {
+            Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
+            supply.SpecialFunctionUpdateZipcode();
+        }
+
+        [OpusDB(2521, OpusAppVer.Opus71, 2521, OpusBuild.FEPublic)]
+        public void Update2521()
+        {
+
+        }
+
+        [OpusDB(2522, OpusAppVer.Opus71, 2522)]
+        public void Update2522()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "CustomerHistory", "Guardian1PhoneMobile"))
+                DM.CreateField("CustomerHistory", "Guardian1PhoneMobile");
+
+            if (!DM.ObjectExist(ObjectType.Column, "CustomerHistory", "Guardian2PhoneMobile"))
+                DM.CreateField("CustomerHistory", "Guardian2PhoneMobile");
+        }
+
+        [OpusDB(2523, OpusAppVer.Opus71, 2523)]
+        public void Update2523()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "GuardianFirstName"))
+                DM.CreateField("Announcement", "GuardianFirstName");
+
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "Guardian2FirstName"))
+                DM.CreateField("Announcement", "Guardian2FirstName");
+
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "GuardianLastName"))
+                DM.CreateField("Announcement", "GuardianLastName");
+
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "Guardian2LastName"))
+                DM.CreateField("Announcement", "Guardian2LastName");
+        }
+
+        [OpusDB(2524, OpusAppVer.Opus71, 2524, OpusBuild.FEPublic)]
+        public void Update2524()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 403, true);
+        }
+
+        [OpusDB(2525, OpusAppVer.Opus71, 2525, OpusBuild.FEPublic)]
+        public void Update2525()
+        {
+            StringBuilder sql = new StringBuilder();
+            // The existing service and its registration are always removed first, whatever the
+            // sector. The service ends up present only when setting 27 equals 2, and in that case
+            // it is rebuilt from scratch. Because of this, a second run leaves the same single
+            // pair of rows.
+            sql.AppendLine("IF (SELECT COUNT(*) FROM ExternalService WHERE ExternalServiceGUID = '30C8E5E6-52D6-4B02-ABE0-C72230669072') > 0 ");
+            sql.AppendLine("BEGIN ");
+            sql.AppendLine("    --- Delete existing SSB service ");
+            sql.AppendLine("    DELETE FROM RegExternalService WHERE ExternalService_GUID = '30C8E5E6-52D6-4B02-ABE0-C72230669072' ");
+            sql.AppendLine("    DELETE FROM ExternalService WHERE ExternalServiceGUID = '30C8E5E6-52D6-4B02-ABE0-C72230669072' ");
+            sql.AppendLine("END ");
+            sql.AppendLine("IF (SELECT SettingValue FROM RegSetting WHERE Setting_ID = 27) = 2 ");
+            sql.AppendLine("BEGIN ");
+            sql.AppendLine("    --- Create new SSB service if public sector");
+            // The service row is inserted before its registration row, the reverse of the delete
+            // order above.
+            sql.AppendLine("    INSERT INTO ExternalService (ExternalServiceGUID, ServiceName, ServiceID, ValidFor, DisplayFields, DefaultURL, Description) VALUES ('30C8E5E6-52D6-4B02-ABE0-C72230669072', 'SSB', 13, 0, 1, 'http://data.ssb.no/api/klass/v1/classifications/131/codesAt?date=', 'SSB API') ");
+            sql.AppendLine("    INSERT INTO RegExternalService (ExternalService_GUID, URL, Active) VALUES ('30C8E5E6-52D6-4B02-ABE0-C72230669072', 'http://data.ssb.no/api/klass/v1/classifications/131/codesAt?date=', 1) ");
+            sql.AppendLine("END ");
+
+            MSSQLDM.ExecuteSQL(sql.ToString());
+        }
+
+        [OpusDB(2526, OpusAppVer.Opus71, 2526)]
+        public void Update2526()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 404, true);
+        }
+
+        [OpusDB(2527, OpusAppVer.Opus71, 2527, OpusBuild.FourCommunity)]
+        public void Update2527()
+        {
+            StringBuilder sql = new StringBuilder();
+            // The WHERE clause limits matches to locked rows whose Fordeling is 'N', so the value
+            // written is always 'N'. Several locked rows for one record therefore cannot write
+            // conflicting values.
+            sql.AppendLine("UPDATE Jour ");
+            sql.AppendLine("    SET Jour.Fordeling = JrLock.Fordeling ");
+            sql.AppendLine("FROM Journal AS Jour ");
+            sql.AppendLine("    INNER JOIN JrLocked AS JrLock ON Jour.ID = JrLock.DentalRecord_ID ");
+            sql.AppendLine("WHERE JrLock.Fordeling = 'N' ");
+
+            MSSQLDM.ExecuteSQL(sql.ToString());
+        }
+
+        [OpusDB(2528, OpusAppVer.Opus71, 2528, OpusBuild.FourCommunity)]
+        public void Update2528()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 124, true);
+        }
+
+        [OpusDB(2529, OpusAppVer.Opus71, 2529)]
+        public void Update2529()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "GuardianToRemove"))
+                DM.CreateField("Announcement", "GuardianToRemove");
+        
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "Guardian2ToRemove"))
+                DM.CreateField("Announcement", "Guardian2ToRemove");
+        }
+
+        [OpusDB(2530, OpusAppVer.Opus71, 2530, OpusBuild.FEPublic)]
+        public void Update2530()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AutoDeleteGuardians"))
+                DM.CreateField("PRIVILIXService", "AutoDeleteGuardians");
+        }
+
+        [OpusDB(2531, OpusAppVer.Opus71, 2531)]
+        public void Update2531()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "PatientActor", "ConsentToMarketing"))
+                DM.CreateField("PatientActor", "ConsentToMarketing");
+
+            if (!DM.ObjectExist(ObjectType.Column, "CustomerHistory", "ConsentToMarketing"))
+                DM.CreateField("CustomerHistory", "ConsentToMarketing");
+
+            // The view and both procedures are recreated after the ConsentToMarketing columns
+            // exist on both tables.
+            DM.CreateView("BPatient");
+            DM.CreateSP("InsertPatient");
+            DM.CreateSP("UpdatePatient");
+        }
+
+        [OpusDB(2532, OpusAppVer.Opus71, 2532, OpusBuild.FEPublic)]
+        public void Update2532()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "NoPatientActor", "SchoolDistrictArea"))
+                DM.CreateField("NoPatientActor", "SchoolDistrictArea");
+        }
+
+        [OpusDB(2533, OpusAppVer.Opus71, 2533)]
+        public void Update2533()
+        {
+            DM.CreateSP("SelectHealthFullByID");
+        }
+
+        [OpusDB(2539, OpusAppVer.Opus71, 2539, OpusBuild.FEPublic)]
+        public void Update2539()
+        {
+            MSSQLDM.ExecuteSQL("UPDATE ExternalService SET DisplayFields = 7 WHERE ExternalServiceGUID = 'EC9B6B4F-3129-4FE6-B97F-E6D099E62356'");
+        }
+
+        [OpusDB(2545, OpusAppVer.Opus71, 2545, OpusBuild.FEPublic)]
+        public void Update2545()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "CustomerHistory", "ImportedFromPRIVILIX"))
+                DM.CreateField("CustomerHistory", "ImportedFromPRIVILIX");
+
+            if (!DM.ObjectExist(ObjectType.Column, "CustomerHistory", "SchoolDistrictArea"))
+                DM.CreateField("CustomerHistory", "SchoolDistrictArea");
+
+            if (!DM.ObjectExist(ObjectType.Column, "CustomerHistory", "SchoolDistrictDescription"))
+                DM.CreateField("CustomerHistory", "SchoolDistrictDescription");
+
+            // The Patient view is recreated again here, after the new CustomerHistory columns are
+            // added.
+            DM.CreateView("Patient");
+        }
+
+        [OpusDB(2546, OpusAppVer.Opus71, 2546, OpusBuild.FEPublic)]
+        public void Update2546()
+        {
+            // Only rows imported from PRIVILIX that already have a SchoolDistrictArea lose their
+            // School_ID. Rows where ImportedFromPRIVILIX is 0 or NULL are untouched. The patient
+            // procedures are recreated after this data change.
+            MSSQLDM.ExecuteSQL("UPDATE NoPatientActor SET School_ID = NULL WHERE ImportedFromPRIVILIX = 1 AND SchoolDistrictArea IS NOT NULL");
+            DM.CreateSP("UpdatePatientNo");
+            DM.CreateSP("InsertPatientNo");
+        }
+
+        [OpusDB(2547, OpusAppVer.Opus71, 2547)]
+        public void Update2547()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "BookingModelObject", "OnlineDescription"))
+                DM.CreateField("BookingModelObject", "OnlineDescription");
+
+            // The view and procedures are recreated after OnlineDescription is added, following
+            // the same pattern as step 2468.
+            DM.CreateView("BookingModel");
+            DM.CreateSP("InsertBookingModel");
+            DM.CreateSP("UpdateBookingModel");
+        }
+
+        [OpusDB(2548, OpusAppVer.Opus71, 2548, OpusBuild.FEPublic)]
+        public void Update2548()
+        {
+
+        }
+
+        [OpusDB(2549, OpusAppVer.Opus71, 2549)]
+        public void Update2549()
+        {
+            DM.CreateSP("SelectPeriodontalDeepestPocketByPatientID");
+        }
+
+        [OpusDB(2550, OpusAppVer.Opus71, 2550)]
+        public void Update2550()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "Announcement", "ImportUser_Id"))
+                DM.CreateField("Announcement", "ImportUser_Id");
+        }
+
+        [OpusDB(2551, OpusAppVer.Opus71, 2551, OpusBuild.FEPublic)]
+        public void Update2551()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AutoResync"))
+                DM.CreateField("PRIVILIXService", "AutoResync");
+            if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AutoResyncDate"))
+                DM.CreateField("PRIVILIXService", "AutoResyncDate");
+        }
+
+        [OpusDB(2552, OpusAppVer.Opus71, 2552, OpusBuild.FEPublic)]
+        public void Update2552()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "ImportNewPatients"))
+                DM.CreateField("PRIVILIXService", "ImportNewPatients");
+        }
+
+        [OpusDB(2553, OpusAppVer.Opus71, 2553)]
+        public void Update2553()
+        {
+            DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
+        }
+
+        [OpusDB(2554, OpusAppVer.Opus71, 2554, OpusBuild.FEPublic)]
+        public void Update2554()
+        {
+            DM.CreateSP("InsertPatientNo");
+        }
+
+        [OpusDB(2555, OpusAppVer.Opus71, 2555)]
+        public void Update2555()
+        {
+            DM.CreateSP("InsertGuardian");
+            DM.CreateSP("UpdateGuardian");
+        }
+
+        [OpusDB(2556, OpusAppVer.Opus71, 2556, OpusBuild.FEPublic)]
+        public void Update2556()
+        {
+            if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "EnableFullSync"))
+                DM.CreateField("PRIVILIXService", "EnableFullSync");
+            if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "FullSyncDate"))
+                DM.CreateField("PRIVILIXService", "FullSyncDate");
+
+            // This copy must run after the new columns are added and before the old ones are
+            // dropped. In any other order the AutoResync values would be lost. AutoResyncDate
+            // values are not carried over; they are dropped with the column.
+            MSSQLDM.ExecuteSQL("UPDATE PRIVILIXService SET EnableFullSync = AutoResync");
+            // Rows with ImportNewPatients = 1 get no FullSyncDate. All other rows keep whatever
+            // FullSyncDate already holds.
+            MSSQLDM.ExecuteSQL("UPDATE PRIVILIXService SET FullSyncDate = NULL WHERE ImportNewPatients = 1");
+
+            if (DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AutoResync"))
+                DM.DeleteField("PRIVILIXService", "AutoResync");
+            if (DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AutoResyncDate"))
+                DM.DeleteField("PRIVILIXService", "AutoResyncDate");
+        }
+
+        [OpusDB(2562, OpusAppVer.Opus71, 2562)]
+        public void Update2562()
+        {
+            if (!DM.ObjectExist(ObjectType.Table, "BusinessAPIPermission", "BusinessAPIPermission"))
+                DM.CreateTable("BusinessAPIPermission");
+        }
+
+        [OpusDB(2563, OpusAppVer.Opus71, 2563, OpusBuild.FourCommunity)]
+        public void Update2563()
+        {
+            // The column is added before the two procedures are recreated.
+            if (!DM.ObjectExist(ObjectType.Column, "SeFkPatientActor", "FKCommentary"))
+                DM.CreateField("SeFkPatientActor", "FKCommentary");
+
+            DM.CreateSP("UpdateSeFKPatient");
+            DM.CreateSP("InsertSeFKPatient");
+        }
+    }
+}

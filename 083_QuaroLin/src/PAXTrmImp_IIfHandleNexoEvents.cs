@@ -1,0 +1,8 @@
+using QuaroLin.Nexo;
+
+namespace QuaroLin
+{
+    public partial class PAXTrmImp
+    {  
+    } // End of class
+} // End namespace
