@@ -25,7 +25,7 @@ namespace Rallavik.Service.Logging
 
             // Each filter accepts one level; filters are checked in order and the first match
             // accepts the event.
-            var errorFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Error },
+            LevelMatchFilter errorFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Error },
                 warnFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Warn },
                 infoFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Info },
                 debugFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Debug };

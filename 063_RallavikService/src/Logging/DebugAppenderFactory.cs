@@ -25,7 +25,7 @@ namespace Rallavik.Service.Logging
 
             // Same filter set as the console appender; events that match none of them are still
             // accepted.
-            var errorFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Error },
+            LevelMatchFilter errorFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Error },
                 warnFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Warn },
                 infoFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Info },
                 debugFilter = new LevelMatchFilter { AcceptOnMatch = true, LevelToMatch = Level.Debug };
