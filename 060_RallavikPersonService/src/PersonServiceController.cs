@@ -61,7 +61,7 @@ namespace Rallavik.PersonService
             }
 
             string url = GetUrl("person/get-by-nin");
-            PersonHandler.Input input = new PersonHandler.Input(_rsaPrivateKey);
+            PersonHandler.DpopProofFactory input = new PersonHandler.DpopProofFactory(_rsaPrivateKey);
             PersonHandler personHandler = new PersonHandler();
             return personHandler.Handle(input, url, _clientId, patientSSN, null, null, null, "", _apiAccessType);
         }
@@ -76,7 +76,7 @@ namespace Rallavik.PersonService
             }
 
             var url = GetUrl("search/person");
-            var input = new PersonHandler.Input(_rsaPrivateKey);
+            var input = new PersonHandler.DpopProofFactory(_rsaPrivateKey);
             var personHandler = new PersonHandler();
             return personHandler.Handle(input, url, _clientId, null, firstName, lastName, birthDate, "", _apiAccessType);
         }
@@ -129,7 +129,7 @@ namespace Rallavik.PersonService
             var input = new Authorize.Input(_audience, _clientId, _kid, _rsaPrivateKey);
             var authorize = new Authorize();
             var response = authorize.Handle(input, _authorizationUrl, _clientId, null, null, null, null, _scopes, _apiAccessType);
-            if (response.ResponseType != ResponseType.Success)
+            if (response.ResponseType != ResponseType.AuthorizeResponse)
             {
                 requestResponse = response;
                 return;

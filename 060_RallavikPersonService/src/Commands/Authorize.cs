@@ -7,7 +7,7 @@ using Rallavik.PersonService.Helpers;
 
 namespace Rallavik.PersonService.Commands
 {
-    public class Authorize : BaseHandler<Authorize.d>
+    public class Authorize : BaseHandler<Authorize.Input>
     {
         public Authorize() : base("/token") { }
 
@@ -15,14 +15,14 @@ namespace Rallavik.PersonService.Commands
         /// Builds the signed JWTs for the token exchange; the private key is XML RSA key text,
         /// parsed again on every call.
         /// </summary>
-        public class d : JsonFunctions
+        public class Input : JsonFunctions
         {
             private string _audience { get; set; }
             private string _clientId { get; set; }
             private string _kid { get; set; }
             private string _rsaPrivateKey { get; set; }
 
-            public d(string audience, string clientId, string kid, string rsaPrivateKey)
+            public Input(string audience, string clientId, string kid, string rsaPrivateKey)
             {
                 _audience = audience;
                 _clientId = clientId;

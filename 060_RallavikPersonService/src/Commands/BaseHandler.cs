@@ -28,7 +28,7 @@ namespace Rallavik.PersonService.Commands
 
             // Only Authorize.d requests fetch a token; every other request type is treated as a
             // person search.
-            if (request is Authorize.d)
+            if (request is Authorize.Input)
             {
                 return GetTokenV3(request, baseUri, clientId, scopes);
             }
@@ -143,13 +143,13 @@ namespace Rallavik.PersonService.Commands
 
             if (IsSuccess(response.StatusCode))
             {
-                if (request is Authorize.d)
+                if (request is Authorize.Input)
                 {
                     var PSAuthorizeObj = JsonConvert.DeserializeObject<PSAuthorize>(response.Content);
                     return new Response(response, PSAuthorizeObj);
                 }
 
-                else if (request is PersonHandler.i) // Get Person
+                else if (request is PersonHandler.DpopProofFactory) // Get Person
                 {
                     dynamic jsonContent = JsonConvert.DeserializeObject<dynamic>(response.Content);
                     return new Response(response, jsonContent, apiAccessType);

@@ -11,6 +11,6 @@ namespace Rallavik.PersonService.Commands
     public interface JsonFunctions
     {
         object GetJwt();
-        object GetDpop(string url, string accessToken);
+        object GetDpop(string url, string accessToken = "");
     }
 }
