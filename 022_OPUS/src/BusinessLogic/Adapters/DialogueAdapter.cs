@@ -7,7 +7,6 @@ namespace OPUS.BusinessLogic.Adapters
 	using OPUS.BusinessLogic.Entities;
 
 	using OPUS.BusinessLogic.Enums;
-	using OPUS.BusinessLogic.Common;
     using OPUS.BusinessLogic.DA.EF;
 
     /// <summary>

@@ -8,7 +8,6 @@ namespace OPUS.BusinessLogic.Adapters
 
 	using OPUS.BusinessLogic.Entities;
 	using OPUS.BusinessLogic.Enums;
-	using OPUS.BusinessLogic.Common;
 	using OPUS.BusinessLogic.Controllers;
     using OPUS.BusinessLogic.Helpers;
 

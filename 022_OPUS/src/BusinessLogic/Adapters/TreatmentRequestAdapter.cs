@@ -6,7 +6,6 @@ namespace OPUS.BusinessLogic.Adapters
 
 	using OPUS.BusinessLogic.Entities;
     using OPUS.BusinessLogic.Enums;
-	using OPUS.BusinessLogic.Common;
 
 	/// <summary>
 	/// Maps stored treatment-request rows to TreatmentRequest objects.

@@ -13,7 +13,6 @@ using OPUS.BusinessLogic.Helpers;
 using Rallavik.BusinessLogic.Helpers;
 using OPUS.Main;
 using OPUS.General;
-using OPUS.BusinessLogic.BU;
 
 namespace OPUS.BusinessLogic.Controllers
 {

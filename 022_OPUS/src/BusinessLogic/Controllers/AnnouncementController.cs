@@ -13,7 +13,6 @@ using System.Linq;
 using System.Text;
 using System.Web.Services.Protocols;
 using System.Security.Cryptography.X509Certificates;
-using OPUS.Resources;
 using System.Windows.Forms;
 using System.Diagnostics;
 using Rallavik.BusinessLogic.Helpers;

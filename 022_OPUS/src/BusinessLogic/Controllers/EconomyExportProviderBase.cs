@@ -1,6 +1,6 @@
 using OPUS.BusinessLogic.DA;
 using OPUS.BusinessLogic.DA.ADO;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.BusinessLogic.Interfaces;
 using OPUS.Main;

@@ -1,7 +1,6 @@
 using System.Collections.Generic;
 using System.Data;
 using OPUS.Data.Main;
-using OPUS.BusinessLogic.DA.FacadeDB;
 
 namespace OPUS.BusinessLogic.Controllers
 {

@@ -21,9 +21,6 @@ using OPUS.DataAccess;
 using OPUS.DataAccess.Main;
 using OPUS.General;
 using OPUS.Main;
-using OPUS.General.Framework;
-using OPUS.Readiness.Controllers;
-using OPUS.Readiness.Security;
 
 
 namespace OPUS.BusinessLogic.Controllers {

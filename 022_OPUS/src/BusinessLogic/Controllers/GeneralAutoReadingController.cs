@@ -3,11 +3,8 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Data.SqlClient;
 using System.Data;
-using OPUS.BusinessLogic.DataSources;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Interfaces;
-using OPUS.BusinessLogic.Repositories;
-using OPUS.BusinessLogic.Services;
 
 namespace OPUS.BusinessLogic.Controllers
 {

@@ -4,7 +4,6 @@ using System.Data;
 using OPUS.BusinessLogic.DA;
 using OPUS.BusinessLogic.Helpers;
 using Rallavik.BusinessLogic.Helpers;
-using Opus.Readiness;
 
 namespace OPUS.BusinessLogic.Controllers
 {

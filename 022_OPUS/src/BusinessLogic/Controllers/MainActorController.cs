@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 using OPUS.BusinessLogic.DA;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 
 namespace OPUS.BusinessLogic.Controllers
 {

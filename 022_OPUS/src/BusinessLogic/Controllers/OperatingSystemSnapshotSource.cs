@@ -1,7 +1,6 @@
 using System;
 using System.Management;
 using OPUS.BusinessLogic.Helpers;
-using Opus.Readiness;
 
 namespace OPUS.BusinessLogic.Controllers
 {

@@ -4,7 +4,7 @@ using System.Data;
 using System.Data.SqlClient;
 using OPUS.Data.Main;
 using OPUS.BusinessLogic.DA;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 
 namespace OPUS.BusinessLogic.Controllers
 {

@@ -4,7 +4,6 @@ using System.Data;
 using OPUS.BusinessLogic.DA;
 using Rallavik.BusinessLogic.Helpers;
 using OPUS.Main;
-using Opus.Readiness;
 
 namespace OPUS.BusinessLogic.Controllers
 {

@@ -16,8 +16,6 @@ using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Extensions;
 using System.Linq.Expressions;
 using OPUS.Main;
-using OPUS.Main.Entities;
-using OPUS.Main.Enums;
 using OPUS.BusinessLogic.EventArg;
 using OPUS.BusinessLogic.Coordinators;
 

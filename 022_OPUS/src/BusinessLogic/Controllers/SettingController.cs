@@ -1,6 +1,6 @@
 namespace OPUS.BusinessLogic.Controllers
 {
-    using Facade;
+    using static Facade;
     using OPUS.BusinessLogic.Coordinators;
     using OPUS.BusinessLogic.DA;
     using OPUS.BusinessLogic.EventArg;

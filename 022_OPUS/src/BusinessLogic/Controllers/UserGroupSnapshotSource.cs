@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Data;
 using OPUS.BusinessLogic.DA;
 using Rallavik.BusinessLogic.Helpers;
-using Opus.Readiness;
 
 namespace OPUS.BusinessLogic.Controllers
 {

@@ -5,7 +5,6 @@ namespace OPUS.BusinessLogic.Controllers
     using System.Data;
     using OPUS.BusinessLogic.DA;
     using Rallavik.BusinessLogic.Helpers;
-    using Opus.Readiness;
 
     /// <summary>
     /// Builds a UserListRequest snapshot by reading the local User +

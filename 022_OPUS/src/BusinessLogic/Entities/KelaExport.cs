@@ -1,5 +1,4 @@
 using OPUS.BusinessLogic.Attributes;
-using OPUS.BusinessLogic.Util;
 using System;
 using System.Collections.Generic;
 using System.Text.RegularExpressions;

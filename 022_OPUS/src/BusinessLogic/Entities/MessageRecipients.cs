@@ -1,6 +1,5 @@
 using System;
 using OPUS.BusinessLogic.Enums;
-using OPUS.BusinessLogic.Interfaces.ConnectDB;
 
 namespace OPUS.BusinessLogic.Entities
 {

@@ -1,6 +1,5 @@
 using System;
 using OPUS.BusinessLogic.Interfaces;
-using OPUS.BusinessLogic.Util;
 using static OPUS.BusinessLogic.Entities.PayTerminalBase;
 
 namespace OPUS.BusinessLogic.Entities

@@ -1,10 +1,5 @@
 using System;
 using System.Linq;
-using Opus.DataAccess;
-using OPUS.BusinessLogic.BusinessObjects.TreatmentEventAction;
-using OPUS.BusinessLogic.Constants;
-using OPUS.BusinessLogic.DataAccess;
-using OPUS.BusinessLogic.EventHandling.EventArguments;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Presenters;

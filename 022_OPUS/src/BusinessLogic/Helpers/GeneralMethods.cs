@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using OPUS.BusinessLogic.Constants;
 using OPUS.BusinessLogic.Enums;
 using System.Drawing;
 

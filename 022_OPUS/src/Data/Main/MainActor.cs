@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using OPUS.DAL.Main;
 using OPUS.General;
 using OPUS.Main;
 

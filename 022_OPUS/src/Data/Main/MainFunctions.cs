@@ -1,5 +1,4 @@
 using System;
-using OPUS.DAL.Main;
 using OPUS.General;
 using OPUS.Main;
 

@@ -1,8 +1,6 @@
 using System;
-using OPUS.DAL.Main;
 using System.Data;
 using OPUS.General;
-using OPUS.UserAdministration;
 
 namespace OPUS.Data.Main
 {

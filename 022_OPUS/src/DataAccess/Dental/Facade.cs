@@ -7,7 +7,6 @@ using OPUS;
 using OPUS.General;
 using OPUS.Main;
 using OPUS.Data.Dental;
-using OPUS.DataAccess.System;
 using OPUS.DataAccess.Dental.Health;
 
 namespace OPUS.DataAccess.Dental

@@ -9,7 +9,6 @@ using System.Text.RegularExpressions;
 using System.Security.Cryptography.X509Certificates;
 using System.Net;
 using System.Web.Services.Protocols;
-using OPUS.Data.CommonData;
 using OPUS.Data.Dental;
 using DSSeTVR2008 = OPUS.BusinessLogic.Migrated.OPUS.Data.Dental.DSSeTVR2008;
 using OPUS.Main;

@@ -2,14 +2,10 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 using System.Web;
-using OPUS.UtilityDAL.CacheManager;
-using OPUS.UtilityDAL.ObjectProcessor;
-using OpusObjects;
-using MessageCom;
 
 namespace OPUS.DataAccess.Dental
 {
-    public class TandenModifier : OPUS.DataAccess.General.OPUSModifier
+    public partial class TandenModifier : OPUS.DataAccess.General.OPUSModifier
     {
         public virtual DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
         {

@@ -10,11 +10,9 @@ using System.Xml.Xsl;
 using System.Security.Cryptography.X509Certificates;
 using OPUS.Main;
 using OPUS.General;
-using OPUS.Messaging;
 using OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Tanden;
 using OPUS.DataAccess.Dental.TandenV8;
 using log4net;
-using OPUS.BusinessLogic.Lib.PRIVILIX.Readiness;
 namespace OPUS.DataAccess.Dental
 {
     public partial class TandenFacade : Base

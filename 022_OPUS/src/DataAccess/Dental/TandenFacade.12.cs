@@ -9,7 +9,6 @@ using System.ServiceModel;
 using System.Text;
 using System.Data.SqlClient;
 using OPUS.DataAccess;
-using OPUS.BusinessLogic.DB;
 using System.Data.SqlTypes;
 using OPUS.BusinessLogic.Migrated.OPUS.Data.Dental;
 using OPUS.DataAccess.Dental;

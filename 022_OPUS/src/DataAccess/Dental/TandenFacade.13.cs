@@ -8,7 +8,6 @@ using System.Net;
 using SqlClient = System.Data.SqlClient;
 
 using OPUS.General;
-using OPUS.Localisation;
 
 using System.Runtime.Caching;
 
@@ -30,7 +29,7 @@ namespace OPUS.DataAccess.Dental
     /// <summary>
     /// Facade class for bonus exchange with Tanden
     /// </summary>
-    public partial class TandenFacade : BusinessLogic.Base
+    public partial class TandenFacade : OPUS.DataAccess.Base
     {
         public DataSet TandenReverseAndSaveClaimRequest_V4(string strUserSSN, int businessID, string organizationNo, DataSet ds,
                                     ref SqlClient.SqlConnection sqlCon, ref SqlClient.SqlTransaction trans)

@@ -12,7 +12,6 @@ using System.Xml.Serialization;
 using Ionic.Zip;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.Helpers;
-using Opus.DataAccess.Database;
 using OPUS.DataAccess.Dental.TandenV5;
 using OPUS.General;
 using OPUS.Main;

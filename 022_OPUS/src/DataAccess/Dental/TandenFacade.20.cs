@@ -17,18 +17,9 @@ using OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Tanden;
 using OPUS.DataAccess;
 using OPUS.General;
 using OPUS.Main;
-using OPUS.PatientManagement;
 using OPUS.DataAccess.Dental.TandenV5;
 using OPUS.DataAccess.Dental.TandenV6;
 using System.Web.Services.Configuration;
-using OPUS.DataAccess.XsdSchemas.PersonSearchV3Response;
-using OPUS.DataAccess.Benefits.EosServiceReference;
-using FKMessageServerAdapterSDK.Common;
-using FKMessageServerAdapterSDK.Entities;
-using FKMessageServerAdapterSDK.Filter;
-using FKMessageServerAdapterSDK.Service;
-using FKMessageServerAdapterSDK.Service.Client;
-using FKMessageServerAdapterSDK.Service.Header;
 
 
 namespace OPUS.DataAccess.Dental

@@ -10,9 +10,6 @@ using OPUS.General;
 using OPUS.Main;
 using OPUS.DataAccess.Dental.TandenV4;
 using OPUS.DataAccess.Dental.TandenV5;
-using OPUS.DataAccess.Dental.Transaction02;
-using OPUS.DataAccess.Modifier;
-using OPUS.DataAccess.Fetcher;
 using OPUS.BusinessLogic.Helpers;
 using System.Runtime.Serialization.Formatters.Binary;
 

@@ -8,10 +8,7 @@ using System.ServiceModel;
 using System.ServiceModel.Channels;
 using System.Transactions;
 using OPUS.General;
-using OPUS.ActorPoint;
 using OPUS.Main;
-using OPUS.SignPoint.DataAccess;
-using OPUS.Main.GeneticTools;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.Xml.Serialization;
 

@@ -1,7 +1,6 @@
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.DataAccess.Dental.TandenV6;
-using OPUS.DataSource.Dental;
 using OPUS.General;
 using System;
 using System.Collections.Generic;
@@ -12,7 +11,6 @@ using System.Runtime.Serialization.Formatters.Binary;
 using System.Security.Cryptography.X509Certificates;
 using System.Timers;
 using System.Xml.Serialization;
-using static OPUS.DataAccess.Dental.TandenV6.RequestReaOrRegType3;
 
 namespace OPUS.DataAccess.Dental
 {

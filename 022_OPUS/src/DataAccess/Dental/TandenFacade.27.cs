@@ -6,7 +6,6 @@ using System.Security.Cryptography.X509Certificates;
 using System.Data.SqlClient;
 using OPUS.Main;
 using OPUS.DataAccess;
-using OPUS.UtilityRutines;
 
 namespace OPUS.DataAccess.Dental
 {

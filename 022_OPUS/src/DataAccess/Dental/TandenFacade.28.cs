@@ -7,14 +7,11 @@ using System.Data.SqlClient;
 
 using OPUS.DataAccess.Dental.TandenV3;
 using Components       = OPUS.DataAccess.Dental.TandenV3;
-using OPUS.AppSettingsReader;
 using OPUS.BusinessLogic.Helpers;
 using System.Xml;
 
-using OPUS.DataAccess.Base;
 using System.Security.Cryptography.X509Certificates;
 using System.Web.Services.Protocols;
-using OPUS.DataAccess.Dental.Controllers;
 using System.Xml.Serialization;
 using System.Runtime.Serialization.Formatters.Binary;
 using OPUS.Main;

@@ -6,7 +6,6 @@ using OPUS.BusinessLogic.Helpers;
 using OPUS.General;
 using OPUS.Main;
 using OPUS.DataAccess.Dental.TandenV3;
-using OPUS.Patient;
 using System.Security.Cryptography.X509Certificates;
 using System.Xml.Serialization;
 using System.Net;

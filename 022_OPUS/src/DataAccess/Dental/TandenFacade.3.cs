@@ -13,7 +13,6 @@ using System.Security.Cryptography.X509Certificates;
 using OPUS.DataAccess.Dental;
 using OPUS.DataAccess.Dental.TandenV7;
 using OPUS.General;
-using OPUS.UserSettings;
 using OPUS.Main;
 namespace OPUS.DataAccess.Dental
 {

@@ -15,9 +15,7 @@ using OPUS.General;
 using TandenV2 = OPUS.DataAccess.Dental.TandenV2;
 using System.Collections.Generic;
 using OPUS.BusinessLogic.Helpers;
-using OPUS.Utilities;
 using OPUS.Main;
-using OPUS.Utilities.FriskvardTandvard;
 
 namespace OPUS.DataAccess.Dental
 {

@@ -4,12 +4,10 @@ using System.Net;
 using System.Xml.Serialization;
 using System.IO;
 using System.Data;
-using OPUS.DataAccess.Dental.Resources.SchemaGenerated_V2;
 using OPUS.DataAccess.Dental;
 using OPUS.DataAccess.Dental.TandenV2;
 using OPUS.Main;
 using OPUS.General;
-using OPUS.General.Preprocessing;
 using OPUS.BusinessLogic.Controllers;
 
 namespace OPUS.DataAccess.Dental

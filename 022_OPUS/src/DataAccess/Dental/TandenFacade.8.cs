@@ -16,7 +16,6 @@ using OPUS.BusinessLogic.Controllers;
 using Microsoft.Web.Services3;
 using Microsoft.Web.Services3.Security;
 using Microsoft.Web.Services3.Security.Tokens;
-using OPUS.Applications.Communication.Ttp.Services.ProxyServices;
 using OPUS.General;
 using OPUS.Main;
 

@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.OleDb;
 using System.Xml.XPath;
-using OPUS.Constants;
 using OPUS.DataAccess.Dental.TandenV8;
 using OPUS.General;
 using OPUS.Main;

@@ -11,7 +11,6 @@ using System.Xml;
 using System.Xml.Serialization;
 using OPUS.Crypto;
 using OPUS.General;
-using OPUSDS.Dental;
 using OPUS.Main;
 using System.Security.Policy;
 using System.Security.Cryptography.X509Certificates;

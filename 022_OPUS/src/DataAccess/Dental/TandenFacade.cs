@@ -4,7 +4,6 @@ using System.Data.SqlClient;
 using System.Windows.Forms;
 using OPUS.DataAccess.Dental;
 using OPUS.DataAccess.Dental.TandenV7;
-using OPUS.DataAccess.Original;
 using OPUS.General;
 using OPUS.Main;
 using System.ServiceModel;

@@ -1,5 +1,4 @@
 using OPUS.BusinessLogic.Helpers;
-using OPUS.Core;
 using OPUS.DataAccess.Dental.TandenV7;
 using OPUS.General;
 using OPUS.Main;

@@ -11,7 +11,6 @@ using System.Net.Mail;
 using System.Net.Mime;
 
 using log4net;
-using OPUS.BusinessLogic.OPUS.Main.Journal;
 
 
 using System.Runtime.Caching;

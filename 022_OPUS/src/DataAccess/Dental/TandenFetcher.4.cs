@@ -10,7 +10,7 @@ namespace OPUS.DataAccess.Dental
     /// <summary>
     /// Summary description for TandenFetcher.
     /// </summary>
-    public class TandenFetcher : OPUSFetcher
+    public partial class TandenFetcher : OPUSFetcher
     {
         /// <summary>
         /// henter alle takster som der ikke er sendt besked om

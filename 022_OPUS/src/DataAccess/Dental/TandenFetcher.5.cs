@@ -7,9 +7,6 @@ using System.Data.SqlClient;
 using System.Text;
 using OPUS.DataAccess;
 using OPUS.DataAccess.General;
-using OPUS.DataAccess.Journal;
-using OPUS.DataAccess.Exceptions;
-using OPUS.Main.DTO.General;
 using OPUS.Main;
 
 

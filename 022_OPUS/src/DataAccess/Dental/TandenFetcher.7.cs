@@ -11,7 +11,7 @@ namespace OPUS.DataAccess.Dental
     /// <summary>
     /// Class to fetch data from DB for dental care module
     /// </summary>
-    public class TandenFetcher : OPUSFetcher
+    public partial class TandenFetcher : OPUSFetcher
     {
         /// <summary>
         /// Get the predefined dental contract infomation by business ID

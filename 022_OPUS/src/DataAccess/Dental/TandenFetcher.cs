@@ -8,13 +8,7 @@ using System.Collections.Generic;
 using System.Text;
 using System.Linq;
 using OPUS.DataAccess.General;
-using OPUS.DataAccess.Pregg;
 using OPUS.General;
-using OPUS.ResourceManager;
-using OPUS.DataAccess.Epj;
-using Opus.DataAccess;
-using OPUS.MessageTools;
-using OpusAdo.Util;
 
 namespace OPUS.DataAccess.Dental
 {

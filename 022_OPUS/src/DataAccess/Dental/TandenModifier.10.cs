@@ -11,7 +11,7 @@ namespace OPUS.DataAccess.Dental
     /// command strings and then calls SaveData. Because that state is shared, one instance must not
     /// run two of these methods at the same time.
     /// </summary>
-    public class TandenModifier : OPUSModifier
+    public partial class TandenModifier : OPUSModifier
     {
         #region public methods
 

@@ -7,7 +7,7 @@ using OPUS.DataAccess.General;
 
 namespace OPUS.DataAccess.Dental
 {
-    public class TandenModifier : OPUSModifier
+    public partial class TandenModifier : OPUSModifier
     {
         #region Save messages to database
         /// <summary>

@@ -7,7 +7,6 @@ using OPUS.Data;
 using System.Data.SqlClient;
 using System.Data;
 using System.ServiceModel;
-using OPUS.DataAccess.Sentinel;
 
 namespace OPUS.DataAccess.Dental
 {

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess.Dental
 	/// Saves SeClaimMessage rows, and through them their SeClaimMessageTreatments, from a DataSet
 	/// by setting the commands, parameters and source table on the shared modifier base.
 	/// </summary>
-	public class TandenModifier : OPUSModifier
+	public partial class TandenModifier : OPUSModifier
 	{
 		/// <summary>
 		/// Claim verwerkings update.

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess.Dental {
     /// Saves dental subsidy claim messages and their treatment lines. Insert, update and parameter
     /// details are set in the inherited fields, then handed to SaveData.
     /// </summary>
-    public class TandenModifier : OPUS.DataAccess.General.OPUSModifier {
+    public partial class TandenModifier : OPUS.DataAccess.General.OPUSModifier {
 
         /// <summary>
         /// Works inside the caller's connection and transaction. This method never commits or rolls

@@ -5,7 +5,7 @@ using OPUS.DataAccess.General;
 
 namespace OPUS.DataAccess.Dental
 {
-    public class TandenModifier : OPUSModifier
+    public partial class TandenModifier : OPUSModifier
     {
         /// <summary>
         /// Saves the SeClaimMessage rows in dsToSave through the base class's insert, update and

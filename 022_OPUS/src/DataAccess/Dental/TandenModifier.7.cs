@@ -13,7 +13,7 @@ namespace OPUS.DataAccess.Dental
     /// calling SaveData. Two calls on one instance at the same time would overwrite each other's
     /// settings.
     /// </summary>
-    public class TandenModifier : OPUSModifier
+    public partial class TandenModifier : OPUSModifier
     {
         // SAVE DATA *****************************************
         public virtual DataSet SaveSEClaimMessage_V3(ref SqlConnection sqlConn, ref SqlTransaction sqlTransaction, DataSet dsToSave, bool resetTreatments)

@@ -6,7 +6,7 @@ using System.Text;
 using OPUS.DataAccess.General;
 
 namespace OPUS.DataAccess.Dental {
-    public class TandenModifier : OPUSModifier {
+    public partial class TandenModifier : OPUSModifier {
 
         #region Write functions
 

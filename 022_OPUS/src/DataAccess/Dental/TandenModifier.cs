@@ -8,7 +8,7 @@ namespace OPUS.DataAccess.Dental
     /// Saves claim messages and their treatment lines by loading the shared command fields of
     /// OPUSModifier and calling SaveData once per table.
     /// </summary>
-    public class TandenModifier : OPUSModifier
+    public partial class TandenModifier : OPUSModifier
     {
         //=======================================================================
         /// <summary>

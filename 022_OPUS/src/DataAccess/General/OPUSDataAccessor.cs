@@ -5,7 +5,7 @@ using System.Data.Common;
 using System.Data.SqlClient;
 using OPUS.General;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 
 namespace OPUS.DataAccess.General
 {

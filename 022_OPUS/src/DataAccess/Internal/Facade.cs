@@ -1,7 +1,6 @@
 using System;
 using System.Data;
 using OPUS.DataAccess.General;
-using OPUS.Data.Internal;
 
 
 namespace OPUS.DataAccess.Internal

@@ -2,8 +2,6 @@ using System.Collections;
 using System.Data;
 using System.Data.SqlClient;
 using System.Data.Common;
-using OPUS.Data.Internal;
-using OPUS.Components;
 using OPUS.DataAccess.General;
 
 namespace OPUS.DataAccess.Internal

@@ -3,7 +3,6 @@ using System.Data;
 using System.Data.SqlClient;
 using System.Data.SqlTypes;
 using OPUS.DataAccess.General;
-using OPUS.Data.Internal;
 
 namespace OPUS.DataAccess.Internal
 {

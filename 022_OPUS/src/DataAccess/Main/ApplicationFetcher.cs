@@ -6,7 +6,6 @@ using System.Collections;
 using System.Text;
 using System.Data.Common;
 using OPUS.BusinessLogic.DA;
-using OPUS.BusinessLogic.General;
 using OPUS.Data.Main;
 using OPUS.Main;
 

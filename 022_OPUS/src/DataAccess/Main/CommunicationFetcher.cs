@@ -5,7 +5,6 @@ using System.Data.SqlClient;
 using OPUS.Main;
 using OPUS.DataAccess.General;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.Financial;
 
 namespace OPUS.DataAccess.Main
 {

@@ -3,7 +3,6 @@ using System.Collections;
 using System.Data.SqlClient;
 using OPUS.DataAccess.General;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.Financial;
 
 namespace OPUS.DataAccess.Main
 {

@@ -2,11 +2,7 @@ using System;
 using System.Data.SqlClient;
 using System.Data.Common;
 using System.Data;
-using OPUS.Main.DataId;
-using OPUS.Data.DataLib;
-using OPUS.Data.Dictionary;
 using OPUS.Data.Main;
-using OPUS.Main.OPUSLib;
 using OPUS.DataAccess.General;
 namespace OPUS.DataAccess.Main
 {

@@ -5,7 +5,6 @@ using System.Data;
 using System.Data.Common;
 using System.Data.SqlClient;
 using OPUS.DataAccess.General;
-using OPUS.BusinessLogic.BH;
 using OPUS.BusinessLogic.DA;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.DataAccess.Main.ExternalService;

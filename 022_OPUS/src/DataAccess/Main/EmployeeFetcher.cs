@@ -5,8 +5,6 @@ using System.Data;
 using System.Data.Common;
 using System.Data.SqlClient;
 using System.Text;
-using SL.OPUS.Data;
-using SL.OPUS.Data.Main;
 using OPUS.Data.Main;
 using OPUS.BusinessLogic;
 

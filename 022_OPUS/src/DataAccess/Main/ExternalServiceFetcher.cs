@@ -4,19 +4,14 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.Common;
 using System.Data.SqlClient;
-using OPUS.SqlClient;
 using System.Data.SqlTypes;
 using System.Text;
 using OPUS.General;
 using OPUS.Main;
-using OPUS.Main.BusinessLogic;
 using System.Net.Http;
 using System.Linq;
 using OPUS.DataAccess.General;
 using OPUS.DataAccess.Main.ExternalService;
-using OPUS.DataAccess.Main.ExternalService.ExternalSource;
-using OPUS.Main.BusinessLogic.FIExternalService;
-using OPUS.Main.FIExternalService;
 
 namespace OPUS.DataAccess.Main
 {

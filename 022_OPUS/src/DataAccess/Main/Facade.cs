@@ -6,21 +6,10 @@ namespace OPUS.DataAccess.Main {
     using System.Linq;
     using System.Security.Cryptography;
     using System.Text.RegularExpressions;
-    using Accounting;
-    using BusinessConnections.Sectra;
-    using Evolua.Contact.RestClient.Models;
-    using ExternalService.ExternalServiceImplemenatation;
-    using Functions;
+    using static ExternalService.ExternalServiceImplemenatation;
     using General;
     using Main;
     using OPUS.Data.Main;
-    using OPUS.Main.CreditCard.Paybyphone;
-    using OPUS.Main.CreditCard.Paybyphone.Models;
-    using OPUS.Main.IntelliCount.Models;
-    using OPUS.Main.Payex.Models;
-    using SMS;
-    using Tools.Security;
-    using UserSettings;
 
     public class Facade : Base {
 

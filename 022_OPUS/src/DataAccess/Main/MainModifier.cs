@@ -3,7 +3,6 @@ using System.Data.OleDb;
 using System.Data.SqlClient;
 using OPUS;
 using OPUS.DataAccess.General;
-using OPUS.BusinessLogic.General;
 
 namespace OPUS.DataAccess.Main
 {

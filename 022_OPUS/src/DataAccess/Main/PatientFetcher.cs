@@ -1,5 +1,4 @@
 using System;
-using OPUS.Data.General;
 using OPUS.Data.Main;
 using System.Data;
 using System.Data.SqlClient;

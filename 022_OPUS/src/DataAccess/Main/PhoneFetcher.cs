@@ -4,7 +4,6 @@ using System.Data.Sql;
 using System.Data.SqlClient;
 
 using OPUS.General;
-using OPUS.DataAccess.Interfaces;
 using OPUS.DataAccess.General;
 #endregion
 

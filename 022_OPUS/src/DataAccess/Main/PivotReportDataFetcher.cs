@@ -9,7 +9,6 @@ using System.Data.SqlClient;
 using System.Collections;
 
 using OPUS.General;
-using OPUS.DataAccess.Interfaces;
 using OPUS.DataAccess.General;
 #endregion
 

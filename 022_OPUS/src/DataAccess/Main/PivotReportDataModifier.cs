@@ -7,7 +7,6 @@ using System.Data.Sql;
 using System.Data.SqlClient;
 
 using OPUS.General;
-using OPUS.DataAccess.Interfaces;
 using OPUS.DataAccess.General;
 #endregion
 namespace OPUS.DataAccess.Main

@@ -9,13 +9,8 @@ using System.Windows.Forms;
 using System.Diagnostics;
 using OPUS.Data;
 using OPUS.Data.Main;
-using OPUS.Data.General;
-using OPUS.Applic.General;
-using OPUS.Applic.Main;
 using OPUS.DataAccess.General;
 using System.Data.Entity;
-using Opus.Core.Interface;
-using OPUS.BusinessLogic.Entities.Models.Main;
 using OPUS.BusinessLogic.DA;
 using System.Data.Common;
 

@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using Opus.MessageServer;
 using System.Collections.Generic;
 using OPUS.DataAccess;
 using OPUS.DataAccess.Main;

@@ -5,7 +5,6 @@ using System.Data.SqlClient;
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.DataAccess.General;
-using OPUS.DataAccess.Helpers;
 
 using log4net;
 

@@ -2,7 +2,7 @@ using System.Collections.Generic;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.DA;
 using OPUS.BusinessLogic.Entities;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using System.Data;
 using System.Xml;
 using System.Xml.Linq;

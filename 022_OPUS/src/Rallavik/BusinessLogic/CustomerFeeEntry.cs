@@ -1,8 +1,8 @@
 using System;
 using System.Data;
-using RALLAVIK.BusinessLogic.Enums;
+using OPUS.BusinessLogic.Enums;
 
-namespace RALLAVIK.BusinessLogic
+namespace OPUS.BusinessLogic
 {
     public class CustomerFeeEntry
     {

@@ -1,7 +1,7 @@
-using RALLAVIK.BusinessLogic.Enums;
+using OPUS.BusinessLogic.Enums;
 
 
-namespace RALLAVIK.BusinessLogic
+namespace OPUS.BusinessLogic
 {
     public class CustomerFeeStatistics
     {

@@ -2,7 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
-using Opus.DataAccess.SqlServer;
 using OPUS.BusinessLogic.Enums;
 
 namespace OPUS.BusinessLogic.DA.ADO

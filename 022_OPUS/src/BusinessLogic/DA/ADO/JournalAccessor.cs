@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 using System.Text;
-using Opus.DataAccess.Orm;
 using OPUS.BusinessLogic.Entities;
 using OPUS.Main;
 

@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
-using Opus.DataAccess.SqlServer;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Presenters;

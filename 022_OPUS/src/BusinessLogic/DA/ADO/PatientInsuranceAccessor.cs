@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
-using Opus.DataAccess.SqlServer;
 using OPUS.BusinessLogic.Entities;
 
 namespace OPUS.BusinessLogic.DA.ADO

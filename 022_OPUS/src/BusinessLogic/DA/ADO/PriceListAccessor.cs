@@ -3,7 +3,6 @@ using System.Data;
 using System.Collections.Generic;
 using System.Data.SqlClient;
 using System.Text;
-using Opus.DataAccess.Orm;
 using OPUS.BusinessLogic.DA.SearchCriteria;
 using OPUS.Main;
 

@@ -1,5 +1,4 @@
 using Rallavik.BusinessLogic.Helpers;
-using Opus.Readiness;
 using System.Collections.Generic;
 using System.Data.SqlClient;
 

@@ -1,7 +1,5 @@
 using System;
 using System.Collections.Generic;
-using OPUS.UlerAdapter;
-using OPUS.BusinessLogic.Entities.Eprescription.Embedded;
 using VibTypes = OPUS.BusinessLogic.Entities.Eprescription.Embedded;
 using OPUS.BusinessLogic.Entities.EprescriptionFi;
 using OPUS.BusinessLogic.Entities.Eprescription;

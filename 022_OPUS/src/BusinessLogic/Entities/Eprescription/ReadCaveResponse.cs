@@ -2,7 +2,6 @@ using System;
 using System.Linq;
 using System.Collections.Generic;
 using System.Text;
-using OPUS.UlerAdapter;
 
 namespace OPUS.BusinessLogic.Entities.Eprescription
 {

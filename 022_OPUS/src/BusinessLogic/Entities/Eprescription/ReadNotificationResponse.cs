@@ -1,5 +1,4 @@
 using System.Collections.Generic;
-using OPUS.UlerAdapter;
 
 namespace OPUS.BusinessLogic.Entities.Eprescription
 {

@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using OPUS.UlerAdapter;
 using System.Linq;
 
 namespace OPUS.BusinessLogic.Entities.Eprescription

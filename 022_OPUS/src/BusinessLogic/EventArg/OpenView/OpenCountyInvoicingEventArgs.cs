@@ -1,7 +1,5 @@
 using System;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.Manager;
-using Opus.Common.Base;
 
 namespace OPUS.BusinessLogic.EventArg.OpenView
 {

@@ -1,9 +1,6 @@
 using System;
 using System.Windows.Forms;
-using Opus.Common.Base;
-using OPUS.UtilityDialog;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.Manager;
 
 namespace OPUS.BusinessLogic.EventArg.OpenView
 {

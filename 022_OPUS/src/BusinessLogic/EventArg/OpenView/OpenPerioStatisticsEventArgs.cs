@@ -1,4 +1,3 @@
-using Opus.Common.Base;
 using System;
 
 namespace OPUS.BusinessLogic.EventArg.OpenView

@@ -1,10 +1,8 @@
-using Opus.Common.Base;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Entities;
 using System;
 using System.Windows.Forms;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.RechargeValue;
 
 namespace OPUS.BusinessLogic.EventArg.OpenView
 {

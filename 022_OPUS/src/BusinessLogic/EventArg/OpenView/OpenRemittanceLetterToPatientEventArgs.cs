@@ -1,7 +1,4 @@
-using Opus.Common.Base;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.Manager;
-using OPUS.UtilityDialog;
 using System;
 using System.Windows.Forms;
 

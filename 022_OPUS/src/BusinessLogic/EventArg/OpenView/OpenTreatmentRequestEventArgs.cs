@@ -1,4 +1,3 @@
-using Opus.Common.Base;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Entities;
 using System;

@@ -5,7 +5,6 @@ using System.Windows.Forms;
 using System.Drawing;
 using System.Data;
 
-using OPUS.DataAccess.Main.LANVIVIO;
 
 namespace OPUS.DataAccess.Main.ExternalService
 {

@@ -3,7 +3,6 @@ using System.Data;
 using System.Windows.Forms;
 using System.Collections;
 using System.Collections.Generic;
-using OPUS.DataAccess.Main.LANVIVIO;
 
 namespace OPUS.DataAccess.Main.ExternalService
 {

@@ -1,4 +1,3 @@
-using OPUS.DataAccess.Main.OpecDataService;
 using System;
 using System.Text;
 using System.Xml;

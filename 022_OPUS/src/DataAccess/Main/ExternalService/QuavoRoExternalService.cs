@@ -1,5 +1,4 @@
 using System;
-using OPUS.DataAccess.Main.LANVIVIO.QuavoRo;
 using System.IO;
 
 namespace OPUS.DataAccess.Main.ExternalService

@@ -3,7 +3,6 @@ namespace OPUS.OtherCompanies.EventArg.OpenView
     using System;
 
     using OPUS.BusinessLogic.Controllers;
-    using OPUS.BusinessLogic.Manager;
 
     /// <summary>
     /// Has no fields; raising the event alone opens the new employee view.

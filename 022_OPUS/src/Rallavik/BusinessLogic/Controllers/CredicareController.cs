@@ -9,13 +9,13 @@ using System.Net.Security;
 using System.Net;
 using System.ServiceModel;
 using Chilkat;
-using RALLAVIK.BusinessLogic.CredicareWebService;
+using OPUS.BusinessLogic.CredicareWebService;
 using System.Data.SqlClient;
-using RALLAVIK.BusinessLogic.Helpers;
-using RALLAVIK.BusinessLogic.Enums;
-using RALLAVIK.BusinessLogic.EventArg;
+using OPUS.BusinessLogic.Helpers;
+using OPUS.BusinessLogic.Enums;
+using OPUS.BusinessLogic.EventArg;
 
-namespace RALLAVIK.BusinessLogic.Controllers
+namespace OPUS.BusinessLogic.Controllers
 {
     public class CredicareController
     {
@@ -1227,7 +1227,7 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
         private string UploadClaims(string usdfXML, InvoiceInfo invoiceInfo, string serviceUserName, string serviceUserPass)
         {
             string uploadReceipt = null;
-            RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt();
+            OPUS.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new OPUS.BusinessLogic.CredicareWebService.UploadReceipt();
             // The DNS identity must match the name in the service's certificate, or WCF rejects
             // the endpoint.
             EndpointAddress endpointAddress = new EndpointAddress(new Uri(URL), EndpointIdentity.CreateDnsIdentity("portal.credicare.no"), new System.ServiceModel.Channels.AddressHeader[0]);
@@ -1274,7 +1274,7 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
         public string[] GetImportReceiptFileList(string serviceUserName, string serviceUserPass)
         {
             string[] iReceiptFileList = null;
-            RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt();
+            OPUS.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new OPUS.BusinessLogic.CredicareWebService.UploadReceipt();
             EndpointAddress endpointAddress = new EndpointAddress(new Uri(URL), EndpointIdentity.CreateDnsIdentity("portal.credicare.no"), new System.ServiceModel.Channels.AddressHeader[0]);
             
             WSHttpBinding binding = new WSHttpBinding();
@@ -1312,7 +1312,7 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
         public string GetImportReceiptFileByName(string serviceFile, string serviceUserName, string serviceUserPass)
         {
             string importReceiptFile = null;
-            RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt();
+            OPUS.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new OPUS.BusinessLogic.CredicareWebService.UploadReceipt();
             EndpointAddress endpointAddress = new EndpointAddress(new Uri(URL), EndpointIdentity.CreateDnsIdentity("portal.credicare.no"), new System.ServiceModel.Channels.AddressHeader[0]);
             
             WSHttpBinding binding = new WSHttpBinding();
@@ -1354,7 +1354,7 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
         public string[] GetRemitFileList(string serviceUserName, string serviceUserPass)
         {
             string[] remitFileList = null;
-            RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt();
+            OPUS.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new OPUS.BusinessLogic.CredicareWebService.UploadReceipt();
             EndpointAddress endpointAddress = new EndpointAddress(new Uri(URL), EndpointIdentity.CreateDnsIdentity("portal.credicare.no"), new System.ServiceModel.Channels.AddressHeader[0]);
             
             WSHttpBinding binding = new WSHttpBinding();
@@ -1392,7 +1392,7 @@ WHERE ExportedInvoiceBatch_GUID = @Guid";
         public string GetRemitFileByName(string serviceFile, string serviceUserName, string serviceUserPass)
         {
             string remitFile = null;
-            RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new RALLAVIK.BusinessLogic.CredicareWebService.UploadReceipt();
+            OPUS.BusinessLogic.CredicareWebService.UploadReceipt UploadReceipt = new OPUS.BusinessLogic.CredicareWebService.UploadReceipt();
             EndpointAddress endpointAddress = new EndpointAddress(new Uri(URL), EndpointIdentity.CreateDnsIdentity("portal.credicare.no"), new System.ServiceModel.Channels.AddressHeader[0]);
             
             WSHttpBinding binding = new WSHttpBinding();

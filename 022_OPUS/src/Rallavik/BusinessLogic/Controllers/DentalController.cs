@@ -2,13 +2,11 @@ using System;
 using System.Collections.Generic;
 using System.Text;
 using System.Data;
-using RALLAVIK.BusinessLogic.DA.FacadeDB;
 using log4net;
-using RALLAVIK.LocalServices;
 using System.Data.SqlClient;
 
 
-namespace RALLAVIK.BusinessLogic.Controllers
+namespace OPUS.BusinessLogic.Controllers
 {
     /// <summary>
     /// Handling of dental claim messages
@@ -17,7 +15,7 @@ namespace RALLAVIK.BusinessLogic.Controllers
     {
         #region Variables
 
-        RALLAVIK.General.LoginInfo LoginInfo;
+        OPUS.General.LoginInfo LoginInfo;
 
         SqlTransaction sqlTrans = null;
 
@@ -27,7 +25,7 @@ namespace RALLAVIK.BusinessLogic.Controllers
         {
             // Login information is captured once, when the controller is created. Later changes to
             // the connection's login are not seen by this instance.
-            LoginInfo = RALLAVIK.BusinessLogic.Facade.Connection.LoginInfo;
+            LoginInfo = OPUS.BusinessLogic.Facade.Connection.LoginInfo;
         }
 
         /// <summary>
@@ -40,7 +38,7 @@ namespace RALLAVIK.BusinessLogic.Controllers
         }
 
         public int InsertSeClaimMessage(DataSet ds,
-                                        RALLAVIK.Main.SeClaimMessageType claimMessageType,
+                                        OPUS.Main.SeClaimMessageType claimMessageType,
                                         int patientActorId,
                                         string patientIdentity,
                                         decimal claimAmountResult,

@@ -1,13 +1,13 @@
-using RALLAVIK.BusinessLogic.DA;
-using RALLAVIK.BusinessLogic.Entities;
-using RALLAVIK.BusinessLogic.FerliWebService;
-using RALLAVIK.BusinessLogic.Helpers;
+using OPUS.BusinessLogic.DA;
+using OPUS.BusinessLogic.Entities;
+using OPUS.BusinessLogic.FerliWebService;
+using OPUS.BusinessLogic.Helpers;
 using System;
 using System.Data;
 using System.ServiceModel;
-using RALLAVIK.BusinessLogic.Properties;
+using OPUS.BusinessLogic.Properties;
 
-namespace RALLAVIK.BusinessLogic.Controllers
+namespace OPUS.BusinessLogic.Controllers
 {
     public class FerliController
     {

@@ -1,14 +1,14 @@
 #region
 
 using System;
-using RALLAVIK.BusinessLogic.Entities;
-using RALLAVIK.BusinessLogic.Interfaces;
-using RALLAVIK.DataAccess.Main.ExternalService;
-using HprSettingsAccessor = RALLAVIK.BusinessLogic.DA.ADO.HprSettingsAccessor;
+using OPUS.BusinessLogic.Entities;
+using OPUS.BusinessLogic.Interfaces;
+using OPUS.DataAccess.Main.ExternalService;
+using HprSettingsAccessor = OPUS.BusinessLogic.DA.ADO.HprSettingsAccessor;
 
 #endregion
 
-namespace RALLAVIK.BusinessLogic.Controllers
+namespace OPUS.BusinessLogic.Controllers
 {
     // Orchestration for the HPR lookup: configuration gate, input normalisation and
     // interpretation of the transport result. HTTP details live in the injected transport client.

@@ -1,18 +1,18 @@
-using RALLAVIK.BusinessLogic.DA;
-using RALLAVIK.BusinessLogic.Entities;
-using RALLAVIK.Crypto;
-using RALLAVIK.Data.Main;
-using RALLAVIK.DataAccess.Main;
-using RALLAVIK.DataAccess.Main.ExternalService;
-using RALLAVIK.General;
+using OPUS.BusinessLogic.DA;
+using OPUS.BusinessLogic.Entities;
+using OPUS.Crypto;
+using OPUS.Data.Main;
+using OPUS.DataAccess.Main;
+using OPUS.DataAccess.Main.ExternalService;
+using OPUS.General;
 using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 using System.Windows.Forms;
-using RALLAVIK.BusinessLogic.Properties;
+using OPUS.BusinessLogic.Properties;
 
-namespace RALLAVIK.BusinessLogic.Controllers
+namespace OPUS.BusinessLogic.Controllers
 {
     /// <summary>
     /// Exports invoices to Rivr one by one and downloads Rivr payment records. Errors are reported
@@ -203,7 +203,7 @@ WHERE ExportedInvoiceBatch_GUID = @ExportedInvoiceBatchGUID AND Betaling_ID = @I
                 var description = GetDescription(r);
                 var unitPrice = Math.Round((double) r["Hon"], 2);
                 var amount = 1;
-                var vatRate = RallavikConvertDBNull.NullToInt(r["MvaSats"]);
+                var vatRate = OpusConvertDBNull.NullToInt(r["MvaSats"]);
                 var orderRow = new
                 {
                     Description = description,

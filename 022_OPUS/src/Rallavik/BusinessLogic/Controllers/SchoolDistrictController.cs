@@ -1,7 +1,7 @@
 using System.Data;
-using RALLAVIK.BusinessLogic.DA;
+using OPUS.BusinessLogic.DA;
 
-namespace RALLAVIK.BusinessLogic.Controllers
+namespace OPUS.BusinessLogic.Controllers
 {
     public class SchoolDistrictController
     {

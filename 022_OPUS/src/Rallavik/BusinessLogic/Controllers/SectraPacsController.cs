@@ -3,7 +3,7 @@ using System.IO;
 using System.Net.Sockets;
 using System.Text;
 
-namespace RALLAVIK.BusinessLogic.Controllers
+namespace OPUS.BusinessLogic.Controllers
 {
     public class SectraPacsController
     {

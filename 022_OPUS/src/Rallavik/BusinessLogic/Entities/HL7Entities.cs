@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 
-namespace RALLAVIK.BusinessLogic.Entities
+namespace OPUS.BusinessLogic.Entities
 {
     #region HL7 Message Generation
 

@@ -1,7 +1,7 @@
 using System.Collections.Generic;
 using Newtonsoft.Json;
 
-namespace RALLAVIK.BusinessLogic.Entities
+namespace OPUS.BusinessLogic.Entities
 {
     public class HprWebserviceSettings
     {

@@ -1,4 +1,4 @@
-namespace RALLAVIK.BusinessLogic.Entities
+namespace OPUS.BusinessLogic.Entities
 {
     /// <summary>
     /// Records one lookup with its typed input; exactly one of IdentifierInput and LastNameInput is

@@ -1,6 +1,6 @@
 using System.Collections.Generic;
 
-namespace RALLAVIK.BusinessLogic.Entities
+namespace OPUS.BusinessLogic.Entities
 {
     public class HprCandidateViewModel
     {

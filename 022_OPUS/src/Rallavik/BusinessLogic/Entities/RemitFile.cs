@@ -1,6 +1,6 @@
 using System;
 
-namespace RALLAVIK.BusinessLogic.Entities
+namespace OPUS.BusinessLogic.Entities
 {
     /// <summary>
     /// Status is a plain number; its meaning comes from remit validation, with StatusDescription

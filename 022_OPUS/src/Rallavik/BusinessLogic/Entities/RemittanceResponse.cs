@@ -8,17 +8,16 @@ using System.Text;
 using System.Xml;
 using System.Xml.Linq;
 using System.Xml.Serialization;
-using RALLAVIK.BusinessLogic.Controllers;
-using RALLAVIK.BusinessLogic.Enums;
-using RALLAVIK.BusinessLogic.Extensions;
-using RALLAVIK.BusinessLogic.Facade;
-using RALLAVIK.BusinessLogic.Helpers;
-using RALLAVIK.BusinessLogic.Properties;
+using OPUS.BusinessLogic.Controllers;
+using OPUS.BusinessLogic.Enums;
+using OPUS.BusinessLogic.Extensions;
+using static OPUS.BusinessLogic.Facade;
+using OPUS.BusinessLogic.Helpers;
+using OPUS.BusinessLogic.Properties;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Epikrise;
-using RALLAVIK.DataAccess.Main;
-using RALLAVIK.DataAccess.Main.DSS;
+using OPUS.DataAccess.Main;
 
-namespace RALLAVIK.BusinessLogic.Entities
+namespace OPUS.BusinessLogic.Entities
 {
     public class RemittanceResponse : ExternalMessage
     {
@@ -862,7 +861,7 @@ namespace RALLAVIK.BusinessLogic.Entities
                 if (!String.IsNullOrEmpty(RemittanceInfo.ServReq_ID))
                 {
                     // Protection is looked up by the request id. Without an id, 0 is returned.
-                    return RALLAVIK.BusinessLogic.Helpers.AddressProtection.GetAddressProtection(RemittanceInfo.ServReq_ID);
+                    return OPUS.BusinessLogic.Helpers.AddressProtection.GetAddressProtection(RemittanceInfo.ServReq_ID);
                 }
                 return 0;
             }

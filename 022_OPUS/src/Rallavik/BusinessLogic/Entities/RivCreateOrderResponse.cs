@@ -1,4 +1,4 @@
-namespace RALLAVIK.BusinessLogic.Entities
+namespace OPUS.BusinessLogic.Entities
 {
     /// <summary>
     /// Plain result of a create-order call; callers read Success first, and ErrorId and

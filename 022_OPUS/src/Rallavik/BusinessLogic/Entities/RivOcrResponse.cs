@@ -1,4 +1,4 @@
-namespace RALLAVIK.BusinessLogic.Entities
+namespace OPUS.BusinessLogic.Entities
 {
     /// <summary>
     /// Same shape as the create-order result, plus PaymentRecords carried as one string.

@@ -3,7 +3,7 @@ using System.Linq;
 using System.Xml.Linq;
 using System.Data;
 
-namespace RALLAVIK.BusinessLogic.Helpers
+namespace OPUS.BusinessLogic.Helpers
 {
     public class KITHDataMappingHelper
     {

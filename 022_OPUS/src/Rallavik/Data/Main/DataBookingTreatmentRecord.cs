@@ -1,4 +1,4 @@
-namespace RALLAVIK.Data.Main
+namespace OPUS.Data.Main
 {
     /// <summary>
     /// Holder for a booking treatment record. Unlike DataRecord, its IDs are non-nullable ints, so
@@ -22,7 +22,7 @@ namespace RALLAVIK.Data.Main
         /// Amount is the only nullable member. null means no amount given, as opposed to 0.
         /// </summary>
         private decimal? _amount;
-        private RALLAVIK.Main.ePriceRate _priceRate;
+        private OPUS.Main.ePriceRate _priceRate;
         /// <summary>
         /// Deletion marker with no behaviour of its own here. It defaults to false.
         /// </summary>
@@ -67,7 +67,7 @@ namespace RALLAVIK.Data.Main
             set { _delete = value; }
         }
 
-        public RALLAVIK.Main.ePriceRate PriceRate
+        public OPUS.Main.ePriceRate PriceRate
         {
             get { return _priceRate; }
             set { _priceRate = value; }

@@ -1,13 +1,13 @@
 using System;
 using System.Data;
-using RALLAVIK.Main;
-using RALLAVIK.Data;
-using RALLAVIK.Data.Main;
-using RALLAVIK.General;
+using OPUS.Main;
+using OPUS.Data;
+using OPUS.Data.Main;
+using OPUS.General;
 using System.Data.SqlClient;
 
 
-namespace RALLAVIK.Data.Main
+namespace OPUS.Data.Main
 {
     /// <summary>
     /// Wraps one pay terminal row. PayTerminalID is held in a field of its own and is neither read

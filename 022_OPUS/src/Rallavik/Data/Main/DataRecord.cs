@@ -1,6 +1,6 @@
 using System;
 
-namespace RALLAVIK.Data.Main
+namespace OPUS.Data.Main
 {
     /// <summary>
     /// Plain holder for one treatment billing record. It does no validation and no change tracking.
@@ -29,7 +29,7 @@ namespace RALLAVIK.Data.Main
         /// <summary>
         /// Starts at ePriceRate's default value, the member equal to 0, unless a caller sets it.
         /// </summary>
-        private RALLAVIK.Main.ePriceRate _priceRate;
+        private OPUS.Main.ePriceRate _priceRate;
         private string _priceCode;
         private string _insuranceCode;
         /// <summary>
@@ -72,7 +72,7 @@ namespace RALLAVIK.Data.Main
             set { _priceCode = value; }
         }
 
-        public RALLAVIK.Main.ePriceRate PriceRate
+        public OPUS.Main.ePriceRate PriceRate
         {
             get { return _priceRate; }
             set { _priceRate = value; }

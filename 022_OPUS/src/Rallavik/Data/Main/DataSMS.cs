@@ -1,7 +1,7 @@
 using System;
 using System.ServiceModel;
 
-namespace RALLAVIK.Data.Main
+namespace OPUS.Data.Main
 {
     /// <summary>
     /// A text message with its scheduling, status and change tracking. Setting any message field
@@ -22,7 +22,7 @@ namespace RALLAVIK.Data.Main
         private DateTime _smsReceived;
         private string _smsText;
         private string _smsReceivers;
-        private RALLAVIK.Main.SMS_Type _smsType;
+        private OPUS.Main.SMS_Type _smsType;
         private DateTime _activityStart;
         private DateTime _activityEnd;
         private int _smsEmployee_ID;
@@ -30,10 +30,10 @@ namespace RALLAVIK.Data.Main
         private int _smsBusiness_ID;
         private int _smsUser_ID;
         private int _smsText_ID;
-        private RALLAVIK.Main.SMS_RequireReply _smsRequiresReply;
+        private OPUS.Main.SMS_RequireReply _smsRequiresReply;
         private string _smsSender;
         private string _smsReceivedText;
-        private RALLAVIK.Main.SMS_Status _smsStatus;
+        private OPUS.Main.SMS_Status _smsStatus;
         /// <summary>
         /// Only the setters ever set this flag; nothing in the class clears it. A caller must reset
         /// it after saving, or every object stays dirty.
@@ -98,7 +98,7 @@ namespace RALLAVIK.Data.Main
             set { _smsReceived = value; SMSDirty = true; }
         }
 
-        public RALLAVIK.Main.SMS_Status SMSStatus
+        public OPUS.Main.SMS_Status SMSStatus
         {
             get { return _smsStatus; }
             set { _smsStatus = value; SMSDirty = true; }
@@ -145,7 +145,7 @@ namespace RALLAVIK.Data.Main
             set { _smsSender = value; SMSDirty = true; }
         }
 
-        public RALLAVIK.Main.SMS_RequireReply SMSRequiresReply
+        public OPUS.Main.SMS_RequireReply SMSRequiresReply
         {
             get { return _smsRequiresReply; }
             set { _smsRequiresReply = value; SMSDirty = true; }
@@ -193,7 +193,7 @@ namespace RALLAVIK.Data.Main
             set { _activityEnd = value; SMSDirty = true; }
         }
 
-        public RALLAVIK.Main.SMS_Type SMSType
+        public OPUS.Main.SMS_Type SMSType
         {
             get { return _smsType; }
             set { _smsType = value; SMSDirty = true; }

@@ -1,10 +1,10 @@
 using System;
 using System.Data;
-using RALLAVIK.Main;
-using RALLAVIK.Data;
-using RALLAVIK.General;
+using OPUS.Main;
+using OPUS.Data;
+using OPUS.General;
 
-namespace RALLAVIK.Data.Main
+namespace OPUS.Data.Main
 {
     /// <summary>
     /// Read-only view over a loaded patient row. Guardian values come from child rows reached
@@ -44,7 +44,7 @@ namespace RALLAVIK.Data.Main
                 if (_dr["EconomicResp_ID"]==DBNull.Value)
                     return 0;
 
-                return RALLAVIK.General.Functions.NotDBNullInt(_dr["EconomicResp_ID"]);
+                return OPUS.General.Functions.NotDBNullInt(_dr["EconomicResp_ID"]);
             }
         }
 
@@ -69,7 +69,7 @@ namespace RALLAVIK.Data.Main
                         {
                             // The first child row marked One wins. If two guardian rows share a
                             // type, the second is never read.
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Email"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Email"]);
                         }
                     }
                 }
@@ -92,7 +92,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Home"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Home"]);
                         }
                     }
                 }
@@ -113,7 +113,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Work"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Work"]);
                         }
                     }
                 }
@@ -134,7 +134,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Mobile"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Mobile"]);
                         }
                     }
                 }
@@ -155,7 +155,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Email"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Email"]);
                         }
                     }
                 }
@@ -176,7 +176,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Home"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Home"]);
                         }
                     }
                 }
@@ -197,7 +197,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Work"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Work"]);
                         }
                     }
                 }
@@ -218,7 +218,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Mobile"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Mobile"]);
                         }
                     }
                 }
@@ -243,7 +243,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["DisplayedName"]);
+                            return OPUS.General.Functions.NotDBNullString(row["DisplayedName"]);
                         }
                     }
                 }
@@ -264,7 +264,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["FirstName"]);
+                            return OPUS.General.Functions.NotDBNullString(row["FirstName"]);
                         }
                     }
                 }
@@ -285,7 +285,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["LastName"]);
+                            return OPUS.General.Functions.NotDBNullString(row["LastName"]);
                         }
                     }
                 }
@@ -306,7 +306,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["DisplayedPersonalNo"]);
+                            return OPUS.General.Functions.NotDBNullString(row["DisplayedPersonalNo"]);
                         }
                     }
                 }
@@ -331,7 +331,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullInt(row["ActorID"]);
+                            return OPUS.General.Functions.NotDBNullInt(row["ActorID"]);
                         }
                     }
                 }
@@ -355,7 +355,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullInt(row["ActorID"]);
+                            return OPUS.General.Functions.NotDBNullInt(row["ActorID"]);
                         }
                     }
                 }
@@ -376,7 +376,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["DisplayedName"]);
+                            return OPUS.General.Functions.NotDBNullString(row["DisplayedName"]);
                         }
                     }
                 }
@@ -397,7 +397,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["FirstName"]);
+                            return OPUS.General.Functions.NotDBNullString(row["FirstName"]);
                         }
                     }
                 }
@@ -418,7 +418,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["LastName"]);
+                            return OPUS.General.Functions.NotDBNullString(row["LastName"]);
                         }
                     }
                 }
@@ -439,7 +439,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["DisplayedPersonalNo"]);
+                            return OPUS.General.Functions.NotDBNullString(row["DisplayedPersonalNo"]);
                         }
                     }
                 }
@@ -460,7 +460,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Address1"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Address1"]);
                         }
                     }
                 }
@@ -481,7 +481,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Address2"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Address2"]);
                         }
                     }
                 }
@@ -502,7 +502,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Address1"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Address1"]);
                         }
                     }
                 }
@@ -523,7 +523,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["Address2"]);
+                            return OPUS.General.Functions.NotDBNullString(row["Address2"]);
                         }
                     }
                 }
@@ -544,7 +544,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["PostalCode"]);
+                            return OPUS.General.Functions.NotDBNullString(row["PostalCode"]);
                         }
                     }
                 }
@@ -565,7 +565,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.One)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["City"]);
+                            return OPUS.General.Functions.NotDBNullString(row["City"]);
                         }
                     }
                 }
@@ -586,7 +586,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["PostalCode"]);
+                            return OPUS.General.Functions.NotDBNullString(row["PostalCode"]);
                         }
                     }
                 }
@@ -607,7 +607,7 @@ namespace RALLAVIK.Data.Main
                     {
                         if (((eGuardianType)row["GuardianType"]) == eGuardianType.Two)
                         {
-                            return RALLAVIK.General.Functions.NotDBNullString(row["City"]);
+                            return OPUS.General.Functions.NotDBNullString(row["City"]);
                         }
                     }
                 }
@@ -675,7 +675,7 @@ namespace RALLAVIK.Data.Main
                 {
                     if (((eGuardianType)row["GuardianType"]) == guardianType)
                     {
-                        return RALLAVIK.General.Functions.NotDBNullString(row["PersonalNo"]);
+                        return OPUS.General.Functions.NotDBNullString(row["PersonalNo"]);
                     }
                 }
             }

@@ -1,6 +1,6 @@
-using RALLAVIK.General;
+using OPUS.General;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess
 {
     /// <summary>
     /// Carries the login context down to the business-service and data-accessor objects that this
@@ -48,7 +48,7 @@ namespace RALLAVIK.DataAccess.Dental
         /// Call this before using the accessor. Queries that read LoginInfo.DatabaseName would
         /// otherwise see no login.
         /// </summary>
-        protected void IniDataAccessor( DataAccess.General.RALLAVIKDataAccessor objODA )
+        protected void IniDataAccessor( DataAccess.General.OPUSDataAccessor objODA )
         {
             objODA.LoginInfo = this.LoginInfo;
         }

@@ -4,12 +4,12 @@ using System.Data;
 using System.Data.SqlClient;
 using System.Data.Common;
 
-using RALLAVIK.General;
-using RALLAVIK.Main;
+using OPUS.General;
+using OPUS.Main;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
-    public class CertificateFetcher : General.RALLAVIKFetcher 
+    public class CertificateFetcher : General.OPUSFetcher 
     {
         #region Constructors
 
@@ -197,4 +197,4 @@ namespace RALLAVIK.DataAccess.Dental
 	    #endregion
 
     } // end of class CertificateFetcher
-} // end of namespace RALLAVIK.DataAccess.Dental
+} // end of namespace OPUS.DataAccess.Dental

@@ -2,9 +2,9 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
-    public class CertificateModifier : General.RALLAVIKModifier
+    public class CertificateModifier : General.OPUSModifier
     {
         #region Constructors
 
@@ -105,4 +105,4 @@ namespace RALLAVIK.DataAccess.Dental
         #endregion
 
     } // end of class CertificateModifier
-} // end of namespace RALLAVIK.DataAccess.Dental
+} // end of namespace OPUS.DataAccess.Dental

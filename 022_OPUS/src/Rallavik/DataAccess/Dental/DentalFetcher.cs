@@ -3,11 +3,11 @@ using System.Data;
 using System.Data.SqlClient;
 using System.Collections;
 using System.Data.Common;
-using RALLAVIK.Main;
+using OPUS.Main;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
-    public class DentalFetcher : General.RALLAVIKFetcher
+    public class DentalFetcher : General.OPUSFetcher
     {
         #region Constructors
 
@@ -33,7 +33,7 @@ namespace RALLAVIK.DataAccess.Dental
         /// <param name="countyActorId">Actor id of the county, returned as a column</param>
         /// <param name="isSymfoni">Whether the export is to Symfoni (then receipt count rows are included)</param>
         /// <returns>The fetched dataset</returns>
-        public DataSet ExportReceiptsToFile(int lngFaktID, double faktPrice, DateTime faktDate, RALLAVIK.Main.eInvoiceExportType type, string countyCareModel, int countyActorId, bool isSymfoni = false)
+        public DataSet ExportReceiptsToFile(int lngFaktID, double faktPrice, DateTime faktDate, OPUS.Main.eInvoiceExportType type, string countyCareModel, int countyActorId, bool isSymfoni = false)
         {
             DataSetToUse = new DataSet();
 

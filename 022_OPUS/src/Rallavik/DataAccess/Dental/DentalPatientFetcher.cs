@@ -3,12 +3,12 @@ using System.Data;
 using System.Data.SqlClient;
 using System.Data.Common;
 
-using RALLAVIK.General;
-using RALLAVIK.Main;
+using OPUS.General;
+using OPUS.Main;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
-    public class DentalPatientFetcher : General.RALLAVIKFetcher
+    public class DentalPatientFetcher : General.OPUSFetcher
     {
 
         #region Constructors

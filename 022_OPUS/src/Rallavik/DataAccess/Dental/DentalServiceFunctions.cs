@@ -1,11 +1,11 @@
 using System.Data.SqlClient;
 using System.Data.Common;
 
-using RALLAVIK.General;
+using OPUS.General;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
-    public class DentalServiceFunctions : General.RALLAVIKDataAccessor
+    public class DentalServiceFunctions : General.OPUSDataAccessor
     {
         # region System functions
 

@@ -2,9 +2,9 @@ using System.Data;
 using System.Data.SqlClient;
 
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
-    public class Sv3FinlandModifier : General.RALLAVIKModifier 
+    public class Sv3FinlandModifier : General.OPUSModifier 
     {
         #region Methods
 
@@ -139,4 +139,4 @@ namespace RALLAVIK.DataAccess.Dental
         #endregion 
         
     } // end of class Sv3FinlandModifier
-} // end of namespace RALLAVIK.DataAccess.Dental
+} // end of namespace OPUS.DataAccess.Dental

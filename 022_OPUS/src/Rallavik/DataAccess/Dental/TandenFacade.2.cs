@@ -4,9 +4,9 @@ using System.Security.Cryptography;
 using System.IO;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.Xml.Serialization;
-using RALLAVIK.DataAccess.Dental.TandenV2;
+using OPUS.DataAccess.Dental.TandenV2;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
     public partial class TandenFacade : Base
     {
@@ -82,9 +82,9 @@ namespace RALLAVIK.DataAccess.Dental
             var fetcher = new TandenFetcher();
             MemoryStream ms = null;
             object obj = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type pacr2 = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type pacr3 = null;
+            OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
+            OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type pacr2 = null;
+            OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type pacr3 = null;
             fetcher.LoginInfo = LoginInfo;
             DataSet dsMessages = fetcher.GetUnhandeledMessagesByBusinessID_V3(businessID, Main.FKResoponseType.PreAssessment, requestID);
 
@@ -117,30 +117,30 @@ namespace RALLAVIK.DataAccess.Dental
             {
                 ds.Tables["PreAssessmentClaimResponse"].NewRow();
                 
-                XmlSerializer s = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType));
+                XmlSerializer s = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType));
                 BinaryFormatter b = new BinaryFormatter();
-                b.Binder = new RALLAVIK.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
+                b.Binder = new OPUS.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                 ms = new MemoryStream((byte[])dsMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                 obj = b.Deserialize(ms);
 
-                if (obj.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType))
+                if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType))
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
                 }
-                else if (obj.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType))
+                else if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType))
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
                 }
 
-                if (gmrt != null && gmrt.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type))
+                if (gmrt != null && gmrt.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type))
                 {
-                    pacr2 = (RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type)((Object)gmrt.Item);
+                    pacr2 = (OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type)((Object)gmrt.Item);
                     AddPAClaimResponseRow_V3(ref ds, pacr2, dsMessages.Tables["SeFKResponseMessage"].Rows[i]);
                     ms.Close();
                 }
-                else if (gmrt != null && gmrt.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type))
+                else if (gmrt != null && gmrt.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type))
                 {
-                    pacr3 = (RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type)((Object)gmrt.Item);
+                    pacr3 = (OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type)((Object)gmrt.Item);
                     AddPAClaimResponseRow_V3(ref ds, pacr3, dsMessages.Tables["SeFKResponseMessage"].Rows[i]);
                     ms.Close();
                 }
@@ -169,8 +169,8 @@ namespace RALLAVIK.DataAccess.Dental
             var fetcher = new TandenFetcher();
             MemoryStream ms = null;
             object obj = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentSTBResponse3Type pacr = null;
+            OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
+            OPUS.DataAccess.Dental.TandenV3.PreAssessmentSTBResponse3Type pacr = null;
             fetcher.LoginInfo = LoginInfo;
             DataSet dsMessages = fetcher.GetUnhandeledMessagesByBusinessID_V3(businessID, Main.FKResoponseType.PreAssessmentSTB, requestID);
 
@@ -195,22 +195,22 @@ namespace RALLAVIK.DataAccess.Dental
             {
                 ds.Tables["PreAssessmentSTBResponse"].NewRow();
 
-                XmlSerializer s = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType));
+                XmlSerializer s = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType));
                 BinaryFormatter b = new BinaryFormatter();
-                b.Binder = new RALLAVIK.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
+                b.Binder = new OPUS.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                 ms = new MemoryStream((byte[])dsMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                 obj = b.Deserialize(ms);
 
                 if (obj.GetType() == typeof(GetMessageResponseType))
                 {
-                    gmrt = (RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)(GetMessageResponseType)obj;
+                    gmrt = (OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)(GetMessageResponseType)obj;
                 }
                 else
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
                 }
 
-                pacr = (RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentSTBResponse3Type)((Object)gmrt.Item);
+                pacr = (OPUS.DataAccess.Dental.TandenV3.PreAssessmentSTBResponse3Type)((Object)gmrt.Item);
                 AddPASTBResponseRow_V3(ref ds, pacr, dsMessages.Tables["SeFKResponseMessage"].Rows[i]);
                 ms.Close();
 
@@ -230,8 +230,8 @@ namespace RALLAVIK.DataAccess.Dental
             var fetcher = new TandenFetcher();
             MemoryStream ms = null;
             object obj = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponse3Type sdcnr = null;
+            OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
+            OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponse3Type sdcnr = null;
             fetcher.LoginInfo = LoginInfo;
             DataSet dsMessages = fetcher.GetUnhandeledMessagesByBusinessID_V3(businessID, Main.FKResoponseType.Subscription);
 
@@ -256,22 +256,22 @@ namespace RALLAVIK.DataAccess.Dental
             {
                 dr = ds.Tables["SubscriptionDentalCareNotificationResponse"].NewRow();
 
-                XmlSerializer s = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType));
+                XmlSerializer s = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType));
                 BinaryFormatter b = new BinaryFormatter();
-                b.Binder = new RALLAVIK.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
+                b.Binder = new OPUS.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                 ms = new MemoryStream((byte[])dsMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                 obj = b.Deserialize(ms);
 
                 if (obj.GetType() == typeof(GetMessageResponseType))
                 {
-                    gmrt = (RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)(GetMessageResponseType)obj;
+                    gmrt = (OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)(GetMessageResponseType)obj;
                 }
                 else
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
                 }
 
-                sdcnr = (RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponse3Type)((Object)gmrt.Item);
+                sdcnr = (OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponse3Type)((Object)gmrt.Item);
                 ms.Close();
 
                 dr["RequestID"] = new Guid(sdcnr.requestid);
@@ -309,8 +309,8 @@ namespace RALLAVIK.DataAccess.Dental
             var fetcher = new TandenFetcher();
             MemoryStream ms = null;
             object obj = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type psr = null;
+            OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
+            OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type psr = null;
             fetcher.LoginInfo = LoginInfo;
             DataSet dsMessages = fetcher.GetUnhandeledMessagesByBusinessID_V3(businessID, Main.FKResoponseType.Payment);
 
@@ -336,22 +336,22 @@ namespace RALLAVIK.DataAccess.Dental
 
             for (int i = 0; i < dsMessages.Tables["SeFKResponseMessage"].Rows.Count; i++)
             {
-                XmlSerializer s = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType));
+                XmlSerializer s = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType));
                 BinaryFormatter b = new BinaryFormatter();
-                b.Binder = new RALLAVIK.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
+                b.Binder = new OPUS.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                 ms = new MemoryStream((byte[])dsMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                 obj = b.Deserialize(ms);
 
-                if (obj.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType))
+                if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType))
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
                 }
                 else
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
                 }
 
-                psr = (RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type)((Object)gmrt.Item);
+                psr = (OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type)((Object)gmrt.Item);
                 AddPaymentResponseRow_V3(ref ds, psr, dsMessages.Tables["SeFKResponseMessage"].Rows[i]);
                 ms.Close();
 
@@ -361,7 +361,7 @@ namespace RALLAVIK.DataAccess.Dental
             return ds;
         }
 
-        private void AddPaymentResponseRow_V3(ref DataSet ds, RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type response, DataRow drResponse)
+        private void AddPaymentResponseRow_V3(ref DataSet ds, OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type response, DataRow drResponse)
         {
             DataRow dr = ds.Tables["PaymentSpecificationResponse"].NewRow();
             DataRow drRcs = null;
@@ -410,9 +410,9 @@ namespace RALLAVIK.DataAccess.Dental
         {
             var fetcher = new TandenFetcher();
             MemoryStream ms = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
+            OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
             object obj = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type psr = null;
+            OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type psr = null;
             fetcher.LoginInfo = LoginInfo;
             DataSet dsMessages = null;
             if (requestID == System.Guid.Empty)
@@ -449,26 +449,26 @@ namespace RALLAVIK.DataAccess.Dental
             {
                 ds.Tables["PaymentSpecificationResponse"].NewRow();
 
-                XmlSerializer s = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType));
+                XmlSerializer s = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType));
                 BinaryFormatter b = new BinaryFormatter();
-                b.Binder = new RALLAVIK.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
+                b.Binder = new OPUS.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                 ms = new MemoryStream((byte[])dsMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                 obj = b.Deserialize(ms);
 
                 if (obj.GetType() == typeof(GetMessageResponseType))
                 {
-                    gmrt = (RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)(GetMessageResponseType)obj;
+                    gmrt = (OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)(GetMessageResponseType)obj;
                 }
-                else if (obj.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType))
+                else if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType))
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
                 }
                 else
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
                 }
 
-                psr = (RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type)((Object)gmrt.Item);
+                psr = (OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type)((Object)gmrt.Item);
                 AddPaymentResponseRow_V3(ref ds, psr, dsMessages.Tables["SeFKResponseMessage"].Rows[i]);
                 ms.Close();
 
@@ -482,8 +482,8 @@ namespace RALLAVIK.DataAccess.Dental
         public bool ResetSeClaimMessageTreated_V3(int seFKResponseID, int faktID)
         {
             bool rv = false;
-            RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type psr = null;
+            OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
+            OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type psr = null;
             var fetcher = new TandenFetcher();
             MemoryStream ms = null;
             object obj = null;
@@ -495,26 +495,26 @@ namespace RALLAVIK.DataAccess.Dental
 
             if (dsMessages.Tables["SeFkPatientActor"].Rows.Count > 0)
             {
-                    XmlSerializer s = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType));
+                    XmlSerializer s = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType));
                     BinaryFormatter b = new BinaryFormatter();
-                    b.Binder = new RALLAVIK.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
+                    b.Binder = new OPUS.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                     ms = new MemoryStream((byte[])dsMessages.Tables["SeFkPatientActor"].Rows[0]["XMLMessage"]);
                     obj = b.Deserialize(ms);
 
                     if (obj.GetType() == typeof(GetMessageResponseType))
                     {
-                        gmrt = (RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)(GetMessageResponseType)obj;
+                        gmrt = (OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)(GetMessageResponseType)obj;
                     }
-                    else if (obj.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType))
+                    else if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType))
                     {
-                        gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
+                        gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
                     }
                     else
                     {
-                        gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
+                        gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
                     }
 
-                    psr = (RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type)((Object)gmrt.Item);
+                    psr = (OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type)((Object)gmrt.Item);
                     rv = ResetPaymentSpecRow_V3(psr, ref modifier);
                     ms.Close();
 
@@ -528,7 +528,7 @@ namespace RALLAVIK.DataAccess.Dental
             return rv;
         }
 
-        private bool ResetPaymentSpecRow_V3(RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type response, ref TandenModifier mod)
+        private bool ResetPaymentSpecRow_V3(OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type response, ref TandenModifier mod)
         {
             bool rv = false;
 
@@ -554,11 +554,11 @@ namespace RALLAVIK.DataAccess.Dental
         /// </summary>
         /// <param name="birthDate">Birthdate (not used)</param>
         /// <returns>A CheckPatientResponse3Type element</returns>
-        public virtual RALLAVIK.DataAccess.Dental.TandenV3.CheckPatientResponse3Type GetEmptyPatientResponseType_V3(DateTime birthDate, string orgNo)
+        public virtual OPUS.DataAccess.Dental.TandenV3.CheckPatientResponse3Type GetEmptyPatientResponseType_V3(DateTime birthDate, string orgNo)
         {
             
-            RALLAVIK.DataAccess.Dental.TandenV3.HighCostDetails2Type hc = new RALLAVIK.DataAccess.Dental.TandenV3.HighCostDetails2Type();
-            RALLAVIK.DataAccess.Dental.TandenV3.CheckPatientResponse3Type cpr = new RALLAVIK.DataAccess.Dental.TandenV3.CheckPatientResponse3Type();
+            OPUS.DataAccess.Dental.TandenV3.HighCostDetails2Type hc = new OPUS.DataAccess.Dental.TandenV3.HighCostDetails2Type();
+            OPUS.DataAccess.Dental.TandenV3.CheckPatientResponse3Type cpr = new OPUS.DataAccess.Dental.TandenV3.CheckPatientResponse3Type();
             hc.amount = Decimal.Zero;
             hc.lasttreatmentdate = new DateTime(1901, 1, 1);
             hc.startdate = new DateTime(1901, 1, 1);
@@ -594,8 +594,8 @@ namespace RALLAVIK.DataAccess.Dental
             var fetcher = new TandenFetcher();
             MemoryStream ms = null;
             object obj = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType pacr = null;
+            OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType gmrt = null;
+            OPUS.DataAccess.Dental.TandenV3.ErrorMessageType pacr = null;
             fetcher.LoginInfo = LoginInfo;
             DataSet dsMessages = fetcher.GetUnhandeledMessagesByBusinessID_V3(businessID, Main.FKResoponseType.Error, requestID);
 
@@ -613,23 +613,23 @@ namespace RALLAVIK.DataAccess.Dental
             {
                 dr = null;
 
-                XmlSerializer s = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType));
+                XmlSerializer s = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType));
                 BinaryFormatter b = new BinaryFormatter();
-                b.Binder = new RALLAVIK.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
+                b.Binder = new OPUS.BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                 ms = new MemoryStream((byte[])dsMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                 obj = b.Deserialize(ms);
 
 
-                if (obj.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType))
+                if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType))
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)(RALLAVIK.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)(OPUS.DataAccess.Dental.TandenV2.GetMessageResponseType)obj);
                 }
-                else if (obj.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType))
+                else if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType))
                 {
-                    gmrt = ((RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
+                    gmrt = ((OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType)obj);
                 }
 
-                pacr = (RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType)((Object)gmrt.Item);
+                pacr = (OPUS.DataAccess.Dental.TandenV3.ErrorMessageType)((Object)gmrt.Item);
                 ms.Close();
 
                 if (pacr.error != null)

@@ -3,9 +3,9 @@ using System.Collections.Generic;
 using System.Security.Cryptography.X509Certificates;
 using System.Data.SqlClient;
 using System.Data;
-using RALLAVIK.General;
+using OPUS.General;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
 	/// <summary>
 	/// This class creates a link between the web and the database concerning dental information.
@@ -14,7 +14,7 @@ namespace RALLAVIK.DataAccess.Dental
 	{
         public Guid TandenUpdateSubscription_V7(string strUserSSN, int businessID, string organizationNo, ref DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
-            RallavikException oe = null;
+            OpusException oe = null;
 
             TandenV7.ResponseType response = null;
             TandenModifier tandenModifier = new TandenModifier();
@@ -28,10 +28,10 @@ namespace RALLAVIK.DataAccess.Dental
                 }
                 #endregion
 
-                TandenV7.SubscriptionDentalCareNotificationRequest4Type notification = new RALLAVIK.DataAccess.Dental.TandenV7.SubscriptionDentalCareNotificationRequest4Type();
+                TandenV7.SubscriptionDentalCareNotificationRequest4Type notification = new OPUS.DataAccess.Dental.TandenV7.SubscriptionDentalCareNotificationRequest4Type();
                 TandenV7.SubscriptionPayment4Type subscriptionPayment = new TandenV7.SubscriptionPayment4Type();
                 TandenV7.ATBUsageType2 atbStatus = new TandenV7.ATBUsageType2();
-                TandenV7.TandenService tandenService = new RALLAVIK.DataAccess.Dental.TandenV7.TandenService(this.UrlEndpoint, this.WSCriticalTimeout);
+                TandenV7.TandenService tandenService = new OPUS.DataAccess.Dental.TandenV7.TandenService(this.UrlEndpoint, this.WSCriticalTimeout);
                 tandenService.ClientCertificates.Add(this.GetTandenCertificate_V7(businessID));
                 TandenV7.ItemChoiceType6 itemChoiceNotificationRequest = TandenV7.ItemChoiceType6.socialsecuritynumber;
                 string subscriptionPatientFK = "";
@@ -54,7 +54,7 @@ namespace RALLAVIK.DataAccess.Dental
                 notification.clinicid = sedentalcareContractRow["CliniCID"].ToString();
                 notification.vendorname = _vendorname;
                 notification.userid = strUserSSN.Replace("-", "");
-                notification.shsinvokedinterface = RALLAVIK.DataAccess.Dental.TandenV7.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
+                notification.shsinvokedinterface = OPUS.DataAccess.Dental.TandenV7.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
                 notification.Item = subscriptionPatientFK; //Socialsecuritynumber, pstn or euoridentificationnumber
                 notification.ItemElementName = itemChoiceNotificationRequest;
                 notification.externalid = sedentalcareContractRow["SeDentalCareContractMessageID"].ToString();
@@ -78,17 +78,17 @@ namespace RALLAVIK.DataAccess.Dental
                 #region validation
                 if (response == null)
                 {
-                    oe = new RallavikException("The webservice returned null-value!", RallavikExceptionType.WebService);
+                    oe = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
                 }
-                else if (response.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV7.ErrorResponseType))
+                else if (response.GetType() == typeof(OPUS.DataAccess.Dental.TandenV7.ErrorResponseType))
                 {
-                    oe = GetRallavikException_V7((RALLAVIK.DataAccess.Dental.TandenV7.ErrorResponseType)response, true);
+                    oe = GetOpusException_V7((OPUS.DataAccess.Dental.TandenV7.ErrorResponseType)response, true);
                 }
                 #endregion
             }
             catch (Exception e)
             {
-                throw this.GetRallavikException(e);
+                throw this.GetOpusException(e);
             }
             if (oe != null)
             {
@@ -179,7 +179,7 @@ namespace RALLAVIK.DataAccess.Dental
             }
             return dsToSave;
         }
-        public DataSet UpdateDentalCareContractInfo_V7(RALLAVIK.DataAccess.Dental.TandenV7.SubscriptionShow3Type subscription, int patientActorID, string orgNo)
+        public DataSet UpdateDentalCareContractInfo_V7(OPUS.DataAccess.Dental.TandenV7.SubscriptionShow3Type subscription, int patientActorID, string orgNo)
         {
             if (subscription != null)
             {
@@ -203,7 +203,7 @@ namespace RALLAVIK.DataAccess.Dental
         {
             try
             {
-                DataSet dsDentalCareContract = this.GetDentalCareContractByPatientID_V7(patientID, RALLAVIK.Main.DentalCareContractCreationType.FK);
+                DataSet dsDentalCareContract = this.GetDentalCareContractByPatientID_V7(patientID, OPUS.Main.DentalCareContractCreationType.FK);
                 DataRow drContract = null;
                 DataRow tmpDR = null;
                 DataView tmpDV = null;
@@ -220,7 +220,7 @@ namespace RALLAVIK.DataAccess.Dental
                     drContract = dsDentalCareContract.Tables["SeDentalCareContract"].NewRow();
                     drContract["SeDentalCareContractID"] = -1;
                     drContract["PatientActor_ID"] = patientID;
-                    drContract["CreationType"] = (int)RALLAVIK.Main.DentalCareContractCreationType.FK;
+                    drContract["CreationType"] = (int)OPUS.Main.DentalCareContractCreationType.FK;
                     dsDentalCareContract.Tables["SeDentalCareContract"].Rows.Add(drContract);
                 }
 
@@ -340,7 +340,7 @@ namespace RALLAVIK.DataAccess.Dental
         public TandenV7.ReceiptType FileSendAttachment_V7(int businessID, string clinicId, string orgNumber, string userId, string filename, string contentType, byte[] base64Content, string externalId, string transactionid, bool endflag, Guid requestId, X509Certificate2 cert)
         {
             TandenV7.ReceiptType fileSendAttachmentResponse = null;
-            BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Tanden.TandenServiceXmlWrapper_V7 tandenServiceXmlWrapper = new BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Tanden.TandenServiceXmlWrapper_V7(this.UrlEndpoint, WSDefaultTimeout);
+            BusinessLogic.Migrated.OPUS.DataAccess.Dental.Tanden.TandenServiceXmlWrapper_V7 tandenServiceXmlWrapper = new BusinessLogic.Migrated.OPUS.DataAccess.Dental.Tanden.TandenServiceXmlWrapper_V7(this.UrlEndpoint, WSDefaultTimeout);
             try
             {
                 tandenServiceXmlWrapper.RequireMtom = true;
@@ -368,7 +368,7 @@ namespace RALLAVIK.DataAccess.Dental
             }
             catch (Exception e)
             {
-                throw this.GetRallavikException(e);
+                throw this.GetOpusException(e);
             }
             return fileSendAttachmentResponse;
         }
@@ -476,21 +476,21 @@ namespace RALLAVIK.DataAccess.Dental
             {
 
                 DataRow row = returnDataSet.Tables["PreAssessmentClaimResponse"].NewRow();
-                System.Xml.Serialization.XmlSerializer xTandenSerializer = new System.Xml.Serialization.XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV7.GetMessageResponseType));
+                System.Xml.Serialization.XmlSerializer xTandenSerializer = new System.Xml.Serialization.XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV7.GetMessageResponseType));
                 System.Runtime.Serialization.Formatters.Binary.BinaryFormatter binaryFormatter = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
                 binaryFormatter.Binder = new BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                 xmlMemoryStream = new System.IO.MemoryStream((byte[])dsUnhandledMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                 serializedObj = binaryFormatter.Deserialize(xmlMemoryStream);
                 preResponseMsg = this.GetMessageResponseType_V7(serializedObj);
-                if (preResponseMsg != null && preResponseMsg.Item != null && preResponseMsg.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse3Type))
+                if (preResponseMsg != null && preResponseMsg.Item != null && preResponseMsg.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse3Type))
                 {
-                    preAssessmentClaimResponse = (RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse3Type)preResponseMsg.Item;								
+                    preAssessmentClaimResponse = (OPUS.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse3Type)preResponseMsg.Item;								
                     this.AddPAClaimResponseRow_V7(ref returnDataSet, preAssessmentClaimResponse, dsUnhandledMessages.Tables["SeFKResponseMessage"].Rows[i]);
                     xmlMemoryStream.Close();
                 }
-                else if (preResponseMsg != null && preResponseMsg.Item != null && preResponseMsg.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type))
+                else if (preResponseMsg != null && preResponseMsg.Item != null && preResponseMsg.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type))
                 {
-                    preAssessmentClaimResponse4 = (RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type)preResponseMsg.Item;
+                    preAssessmentClaimResponse4 = (OPUS.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type)preResponseMsg.Item;
                     this.AddPAClaimResponseRow_V7(ref returnDataSet, preAssessmentClaimResponse4, dsUnhandledMessages.Tables["SeFKResponseMessage"].Rows[i]);
                     xmlMemoryStream.Close();
                 }
@@ -534,12 +534,12 @@ namespace RALLAVIK.DataAccess.Dental
             {
 
                 DataRow row = returnDataSet.Tables["PreAssessmentSTBResponse"].NewRow();
-                System.Xml.Serialization.XmlSerializer xTandenSerializer = new System.Xml.Serialization.XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV7.GetMessageResponseType));
+                System.Xml.Serialization.XmlSerializer xTandenSerializer = new System.Xml.Serialization.XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV7.GetMessageResponseType));
                 System.Runtime.Serialization.Formatters.Binary.BinaryFormatter binaryFormatter = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
                 binaryFormatter.Binder = new BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                 xmlMemoryStream = new System.IO.MemoryStream((byte[])dsUnhandledMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                 serializedObj = binaryFormatter.Deserialize(xmlMemoryStream);
-                preAssessmentSTBResponse3 = (RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentSTBResponse3Type)this.GetMessageResponseType_V7(serializedObj).Item;
+                preAssessmentSTBResponse3 = (OPUS.DataAccess.Dental.TandenV7.PreAssessmentSTBResponse3Type)this.GetMessageResponseType_V7(serializedObj).Item;
                 this.AddPASTBResponseRow_V7(ref returnDataSet, preAssessmentSTBResponse3, dsUnhandledMessages.Tables["SeFKResponseMessage"].Rows[i]); 
                 xmlMemoryStream.Close();
                 preAssessmentSTBResponse3 = null;
@@ -573,16 +573,16 @@ namespace RALLAVIK.DataAccess.Dental
 
             for (int i = 0; i < dsUnhandledMessages.Tables["SeFKResponseMessage"].Rows.Count; i++)
             {
-                System.Xml.Serialization.XmlSerializer xTandenSerializer = new System.Xml.Serialization.XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV7.GetMessageResponseType));
+                System.Xml.Serialization.XmlSerializer xTandenSerializer = new System.Xml.Serialization.XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV7.GetMessageResponseType));
                 System.Runtime.Serialization.Formatters.Binary.BinaryFormatter binaryFormatter = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
                 binaryFormatter.Binder = new BusinessLogic.Helpers.BusinessLogicSerializationBinder();
                 xmlMemoryStream = new System.IO.MemoryStream((byte[])dsUnhandledMessages.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
                 serializedObj = binaryFormatter.Deserialize(xmlMemoryStream);
                 xmlMemoryStream.Close();
                 expertResponseMsg = this.GetMessageResponseType_V7(serializedObj);
-                if (expertResponseMsg.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV7.SubscriptionDentalCareNotificationResponse4Type))
+                if (expertResponseMsg.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV7.SubscriptionDentalCareNotificationResponse4Type))
                 {
-                    RALLAVIK.DataAccess.Dental.TandenV7.SubscriptionDentalCareNotificationResponse4Type subscriptionDentalCareResponse4 = (RALLAVIK.DataAccess.Dental.TandenV7.SubscriptionDentalCareNotificationResponse4Type)expertResponseMsg.Item;
+                    OPUS.DataAccess.Dental.TandenV7.SubscriptionDentalCareNotificationResponse4Type subscriptionDentalCareResponse4 = (OPUS.DataAccess.Dental.TandenV7.SubscriptionDentalCareNotificationResponse4Type)expertResponseMsg.Item;
                     DateTime receivedTime = (DateTime)dsUnhandledMessages.Tables["SeFKResponseMessage"].Rows[i]["ReceivedTime"];
                     AddSubscriptionDentalCareResponse4Type_V7(subscriptionDentalCareResponse4, returnDataSet, receivedTime);
                 }

@@ -5,15 +5,15 @@ using System.Data.SqlClient;
 using System.Net;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.Xml.Serialization;
-using RALLAVIK.BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Tanden;
-using RALLAVIK.DataAccess.Dental.TandenV3;
+using OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Tanden;
+using OPUS.DataAccess.Dental.TandenV3;
 
-using RALLAVIK.General;
-using RALLAVIK.Main;
+using OPUS.General;
+using OPUS.Main;
 
 using System.IO;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
     public partial class TandenFacade:Base
     {
@@ -26,7 +26,7 @@ namespace RALLAVIK.DataAccess.Dental
         /// <param name="clinicID">The current clinic's ID</param>
         /// <param name="requestID">A reference to the message's ID found in the response</param>
         /// <returns>The result of the fetched message</returns>
-        public virtual RALLAVIK.Main.FKResponseResultType TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNo, string clinicID, Guid requestID, bool saveToDB)
+        public virtual OPUS.Main.FKResponseResultType TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNo, string clinicID, Guid requestID, bool saveToDB)
         {
             // The DataSet is replaced by an empty schema clone once inside the try; this instance
             // is never used.
@@ -52,7 +52,7 @@ namespace RALLAVIK.DataAccess.Dental
             ws.ClientCertificates.Add(GetTandenCertificate_V3(businessID));
 
             // Default to OK, inverted event results causes handler.cs to show a messagebox
-            RALLAVIK.Main.FKResponseResultType response = RALLAVIK.Main.FKResponseResultType.OK;
+            OPUS.Main.FKResponseResultType response = OPUS.Main.FKResponseResultType.OK;
 
             try
             {
@@ -76,9 +76,9 @@ namespace RALLAVIK.DataAccess.Dental
                getMessageResponseType1 = ws.FKTVGetMessage(getMessageType);
 
                // An empty queue maps to None rather than OK, which lets the caller stop polling.
-               if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.QueueEmptyResponseType))
+               if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.QueueEmptyResponseType))
                {// Queue Empty - all the work is handled
-                   response = RALLAVIK.Main.FKResponseResultType.None;
+                   response = OPUS.Main.FKResponseResultType.None;
                }
                else
                {
@@ -86,13 +86,13 @@ namespace RALLAVIK.DataAccess.Dental
                    // result stays OK.
                    if ((getMessageResponseType1.requestid != System.Guid.Empty.ToString()))
                    {
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ErrorResponseType))
                        {  // An error occured at request
-                          XmlSerializer serializerErrorResponse = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType));
+                          XmlSerializer serializerErrorResponse = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV3.ErrorResponseType));
                        }
                        else
                        { //Should be the only other
-                          XmlSerializer serializerGetMessageResponse = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType));
+                          XmlSerializer serializerGetMessageResponse = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType));
                        }
 
                        // The row is created from the cloned schema, so the column names below must
@@ -118,49 +118,49 @@ namespace RALLAVIK.DataAccess.Dental
 
                        // The type checks are independent ifs, not else-ifs; an item type that
                        // matches none leaves ResponseType unset.
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ClaimResponseType) || getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type) || getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse2Type))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ClaimResponseType) || getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type) || getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SubmitClaimResponse2Type))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.Claim;
                            // Only claim responses can change the returned result; every other
                            // stored type returns OK.
                            response = GetSubmitClaimResponseType(getMessageResponseType1);
                        }//We have a claim
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type) || getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type) || getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.PreAssessmentClaim; 
                        }//We have a pre-assessed claim
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponseType) || getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponse3Type))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponseType) || getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponse3Type))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.Login;
                        }//We have a login
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.Bitfile;
                        }//We have a bitfile
 
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ErrorMessageType))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.Error;
                        }//We have an error message which is not normal error message you get
 
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.TestRoundTripResponseType))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.TestRoundTripResponseType))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.Test;
                        }//We have a test round trip
 
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ReverseClaimResponseType))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ReverseClaimResponseType))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.ReverseClaim;
                        }
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ReverseClaimResponse2Type))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ReverseClaimResponse2Type))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.ReverseClaim2;
                        }
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SendAttachmentResponse2Type))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SendAttachmentResponse2Type))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.AttachmentReceipt;
                        }
-                       if (getMessageResponseType1.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.PreAssessmentSTBResponse3Type))
+                       if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentSTBResponse3Type))
                        {
                            erm["ResponseType"] = (short)FKResoponseType.PreAssessmentClaimAmount;
                        }
@@ -190,19 +190,19 @@ namespace RALLAVIK.DataAccess.Dental
                 // rethrown with its stack trace reset.
                 if (ex.GetType() == typeof(System.Net.WebException))
                 {
-                    RallavikException ope = new RallavikException("An error occured while trying to access the network", RallavikExceptionType.ServerGeneral, ex);
+                    OpusException ope = new OpusException("An error occured while trying to access the network", OpusExceptionType.ServerGeneral, ex);
                 }
                 else if (ex.GetType() == typeof(System.Web.Services.Protocols.SoapException))
                 {
-                    RallavikException ope = new RallavikException("The data sent to FK, are not formatted correctly", RallavikExceptionType.ServerGeneral, ex);
+                    OpusException ope = new OpusException("The data sent to FK, are not formatted correctly", OpusExceptionType.ServerGeneral, ex);
                 }
-                else if (ex.GetType() == typeof(RallavikException))
+                else if (ex.GetType() == typeof(OpusException))
                 {
-                    RallavikException ope = (RallavikException)ex;
+                    OpusException ope = (OpusException)ex;
                 }
                 else
                 {
-                    RallavikException ope = new RallavikException(ex.Message, RallavikExceptionType.ServerGeneral, ex);
+                    OpusException ope = new OpusException(ex.Message, OpusExceptionType.ServerGeneral, ex);
                 }
                 throw ex;
             }
@@ -212,12 +212,12 @@ namespace RALLAVIK.DataAccess.Dental
         /// Maps a claim response to the result shown to the user; anything unrecognised counts as
         /// OK.
         /// </summary>
-        private RALLAVIK.Main.FKResponseResultType GetSubmitClaimResponseType(RALLAVIK.DataAccess.Dental.TandenV3.GetMessageResponseType response)
+        private OPUS.Main.FKResponseResultType GetSubmitClaimResponseType(OPUS.DataAccess.Dental.TandenV3.GetMessageResponseType response)
         {
             Main.FKResponseResultType submitClaimResult = Main.FKResponseResultType.OK;
-            if (response.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType))
+            if (response.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ErrorMessageType))
             {
-                RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType submitClaimErrorResponse = response.Item as RALLAVIK.DataAccess.Dental.TandenV3.ErrorMessageType;
+                OPUS.DataAccess.Dental.TandenV3.ErrorMessageType submitClaimErrorResponse = response.Item as OPUS.DataAccess.Dental.TandenV3.ErrorMessageType;
                 // Only the first error's code is checked; code "002" is treated as a technical
                 // block rather than a rejection.
                 if (submitClaimErrorResponse.error[0].errorcode == "002")  // Teknisk spärr.
@@ -225,16 +225,16 @@ namespace RALLAVIK.DataAccess.Dental
                 else
                     submitClaimResult = Main.FKResponseResultType.NotOk;
             }
-            else if (response.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ClaimResponseType))
+            else if (response.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ClaimResponseType))
             {
-                RALLAVIK.DataAccess.Dental.TandenV3.ClaimResponseType submitClaimResponse = response.Item as RALLAVIK.DataAccess.Dental.TandenV3.ClaimResponseType;
+                OPUS.DataAccess.Dental.TandenV3.ClaimResponseType submitClaimResponse = response.Item as OPUS.DataAccess.Dental.TandenV3.ClaimResponseType;
                 // Any failed reimbursement entry marks the whole claim as not OK.
                 if (submitClaimResponse.failedreimbursement.Length > 0)
                     submitClaimResult = Main.FKResponseResultType.NotOk;
             }
-            else if (response.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type))
+            else if (response.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type))
             {
-                RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type submitClaimResponse = response.Item as RALLAVIK.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type;
+                OPUS.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type submitClaimResponse = response.Item as OPUS.DataAccess.Dental.TandenV3.SubmitClaimResponse3Type;
                 // Status D maps to NotOk and M to ManualHandling; every other status stays OK.
                 if (submitClaimResponse.claimstatus == ClaimStatusType.D)
                     submitClaimResult = Main.FKResponseResultType.NotOk;
@@ -258,8 +258,8 @@ namespace RALLAVIK.DataAccess.Dental
         public virtual Guid TandenSubmitDentalcareContract_V3(DataRow contractRow, List<string> diagnosisList, string strUserSSN, int businessID,
             string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
-            RallavikException ope = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.ResponseType result = null;
+            OpusException ope = null;
+            OPUS.DataAccess.Dental.TandenV3.ResponseType result = null;
             TandenModifier fm = new TandenModifier();
 
             try
@@ -273,14 +273,14 @@ namespace RALLAVIK.DataAccess.Dental
                 if (!VerifyData_V3(orgNo, patientNo, clinicID.ToString(), "193801033907")) // Fake organization number if tanden system is down..
                     return Guid.Empty;
 
-                RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type dentalcareContractType = new RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type();
-                RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDefinition2Type dentalcareContract = new RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDefinition2Type();
-                RALLAVIK.DataAccess.Dental.TandenV3.ATBUsageType atbUsage = new RALLAVIK.DataAccess.Dental.TandenV3.ATBUsageType();
+                OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type dentalcareContractType = new OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type();
+                OPUS.DataAccess.Dental.TandenV3.SubscriptionDefinition2Type dentalcareContract = new OPUS.DataAccess.Dental.TandenV3.SubscriptionDefinition2Type();
+                OPUS.DataAccess.Dental.TandenV3.ATBUsageType atbUsage = new OPUS.DataAccess.Dental.TandenV3.ATBUsageType();
                 TandenService ws = new TandenService(this.UrlEndpoint, WSCriticalTimeout);
                 ws.ClientCertificates.Add(GetTandenCertificate_V3(businessID));
 
                 // Adding land variables for patients who are temporary residence or who have chosen not to display the patient's personal number
-                RALLAVIK.DataAccess.Dental.TandenV3.ItemChoiceType8 itemChoiceType = RALLAVIK.DataAccess.Dental.TandenV3.ItemChoiceType8.socialsecuritynumber;
+                OPUS.DataAccess.Dental.TandenV3.ItemChoiceType8 itemChoiceType = OPUS.DataAccess.Dental.TandenV3.ItemChoiceType8.socialsecuritynumber;
                 // The patient identity may be a personal number or another identifier;
                 // itemChoiceType is set by ref to say which one it is.
                 string patientIdentity = GetPatientIdentity_V3((int)contractRow["PatientActor_ID"], ref itemChoiceType, country, displayedPersonalNo, euCertificate, passportNo);
@@ -297,7 +297,7 @@ namespace RALLAVIK.DataAccess.Dental
                 dentalcareContractType.clinicid = contractRow["ClinicID"].ToString();
                 dentalcareContractType.vendorname = _vendorname;
                 dentalcareContractType.userid = strUserSSN.Replace("-", "");  //Denna hämtas från databasen (SeActor.SSN)
-                dentalcareContractType.shsinvokedinterface = RALLAVIK.DataAccess.Dental.TandenV3.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
+                dentalcareContractType.shsinvokedinterface = OPUS.DataAccess.Dental.TandenV3.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
                 dentalcareContractType.Item = patientIdentity;
                 dentalcareContractType.ItemElementName = itemChoiceType;
                 // The external ID carries the local contract message ID so the reply can be
@@ -339,32 +339,32 @@ namespace RALLAVIK.DataAccess.Dental
                 result = ws.FKTVSubscriptionDentalCarev3(dentalcareContractType);
 
                 if (result == null)
-                    ope = new RallavikException("The webservice returned null-value!", RallavikExceptionType.WebService);
-                else if (result.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType))
-                    ope = GetRallavikException_V3((RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType)result, true);
+                    ope = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
+                else if (result.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ErrorResponseType))
+                    ope = GetOpusException_V3((OPUS.DataAccess.Dental.TandenV3.ErrorResponseType)result, true);
 
             }
             catch (Exception ex) 
             {
-                RallavikException ope3 = null;
+                OpusException ope3 = null;
                 if (ex.GetType() == typeof(System.Net.WebException))
                 {
-                    ope3 = new RallavikException("An error occured while trying to access the network", RallavikExceptionType.ServerGeneral, ex);
+                    ope3 = new OpusException("An error occured while trying to access the network", OpusExceptionType.ServerGeneral, ex);
                 }
                 else if (ex.GetType() == typeof(System.Web.Services.Protocols.SoapException))
                 {
                     System.Web.Services.Protocols.SoapException se = (System.Web.Services.Protocols.SoapException)ex;
                     // The SOAP fault detail text is preferred over the generic message when the
                     // fault has one.
-                    ope3 = new RallavikException(se.Detail != null ? se.Detail.InnerText : se.Message, RallavikExceptionType.ServerGeneral, se);
+                    ope3 = new OpusException(se.Detail != null ? se.Detail.InnerText : se.Message, OpusExceptionType.ServerGeneral, se);
                 }
-                else if (ex.GetType() == typeof(RallavikException))
+                else if (ex.GetType() == typeof(OpusException))
                 {
-                   ope3 = (RallavikException)ex;
+                   ope3 = (OpusException)ex;
                 }
                 else
                 {
-                    ope3 = new RallavikException(ex.Message, RallavikExceptionType.ServerGeneral, ex);
+                    ope3 = new OpusException(ex.Message, OpusExceptionType.ServerGeneral, ex);
                 }
                 throw ope3;
             }
@@ -399,26 +399,26 @@ namespace RALLAVIK.DataAccess.Dental
         public virtual Guid TandenUpdateSubscription_V3(string strUserSSN, int businessID, string organizationNo, ref DataSet ds,
             string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
-            RallavikException ope = null;
-            RALLAVIK.DataAccess.Dental.TandenV3.ResponseType result = null;
+            OpusException ope = null;
+            OPUS.DataAccess.Dental.TandenV3.ResponseType result = null;
             TandenModifier fm = new TandenModifier();
-            RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionPayment2Type subscription = null;
+            OPUS.DataAccess.Dental.TandenV3.SubscriptionPayment2Type subscription = null;
 
             try
             {
                 // An empty contract table returns Guid.Empty without calling the service.
                 if (ds.Tables["SEDentalCareContract"].Rows.Count < 1) return Guid.Empty;
 
-                RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type dentalcareContractType = new RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type();
-                subscription = new RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionPayment2Type();
+                OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type dentalcareContractType = new OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationRequest3Type();
+                subscription = new OPUS.DataAccess.Dental.TandenV3.SubscriptionPayment2Type();
                 
-                RALLAVIK.DataAccess.Dental.TandenV3.TandenService ws = new RALLAVIK.DataAccess.Dental.TandenV3.TandenService(this.UrlEndpoint, WSCriticalTimeout);
-                RALLAVIK.DataAccess.Dental.TandenV3.ATBUsageType atbusage = new RALLAVIK.DataAccess.Dental.TandenV3.ATBUsageType();
+                OPUS.DataAccess.Dental.TandenV3.TandenService ws = new OPUS.DataAccess.Dental.TandenV3.TandenService(this.UrlEndpoint, WSCriticalTimeout);
+                OPUS.DataAccess.Dental.TandenV3.ATBUsageType atbusage = new OPUS.DataAccess.Dental.TandenV3.ATBUsageType();
 
                 ws.ClientCertificates.Add(GetTandenCertificate_V3(businessID));
 
                 // Adding land variables for patients who are temporary residence or who have chosen not to display the patient's personal number
-                RALLAVIK.DataAccess.Dental.TandenV3.ItemChoiceType8 itemChoiceType = RALLAVIK.DataAccess.Dental.TandenV3.ItemChoiceType8.socialsecuritynumber;
+                OPUS.DataAccess.Dental.TandenV3.ItemChoiceType8 itemChoiceType = OPUS.DataAccess.Dental.TandenV3.ItemChoiceType8.socialsecuritynumber;
                 
                 string patientregNo = "";
 
@@ -437,7 +437,7 @@ namespace RALLAVIK.DataAccess.Dental
                 dentalcareContractType.clinicid = drContract["CliniCID"].ToString();
                 dentalcareContractType.vendorname = _vendorname;
                 dentalcareContractType.userid = strUserSSN.Replace("-", "");  //Denna hämtas från databasen (SeActor.SSN)
-                dentalcareContractType.shsinvokedinterface = RALLAVIK.DataAccess.Dental.TandenV3.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
+                dentalcareContractType.shsinvokedinterface = OPUS.DataAccess.Dental.TandenV3.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
                 dentalcareContractType.Item = patientregNo;
                 dentalcareContractType.ItemElementName = itemChoiceType;
 
@@ -463,30 +463,30 @@ namespace RALLAVIK.DataAccess.Dental
                 result = ws.FKTVSubscriptionDentalCarev3(dentalcareContractType);
 
                 if (result == null)
-                    ope = new RallavikException("The webservice returned null-value!", RallavikExceptionType.WebService);
-                else if (result.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType))
-                    ope = GetRallavikException_V3((RALLAVIK.DataAccess.Dental.TandenV3.ErrorResponseType)result, true);
+                    ope = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
+                else if (result.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ErrorResponseType))
+                    ope = GetOpusException_V3((OPUS.DataAccess.Dental.TandenV3.ErrorResponseType)result, true);
 
             }
             catch (Exception ex)
             {
-                RallavikException ope3 = null;
+                OpusException ope3 = null;
                 if (ex.GetType() == typeof(System.Net.WebException))
                 {
-                    ope3 = new RallavikException("An error occured while trying to access the network", RallavikExceptionType.ServerGeneral, ex);
+                    ope3 = new OpusException("An error occured while trying to access the network", OpusExceptionType.ServerGeneral, ex);
                 }
                 else if (ex.GetType() == typeof(System.Web.Services.Protocols.SoapException))
                 {
                     System.Web.Services.Protocols.SoapException se = (System.Web.Services.Protocols.SoapException)ex;
-                    ope3 = new RallavikException(se.Detail != null ? se.Detail.InnerText : se.Message, RallavikExceptionType.ServerGeneral, se);
+                    ope3 = new OpusException(se.Detail != null ? se.Detail.InnerText : se.Message, OpusExceptionType.ServerGeneral, se);
                 }
-                else if (ex.GetType() == typeof(RallavikException))
+                else if (ex.GetType() == typeof(OpusException))
                 {
-                    ope3 = (RallavikException)ex;
+                    ope3 = (OpusException)ex;
                 }
                 else
                 {
-                    ope3 = new RallavikException(ex.Message, RallavikExceptionType.ServerGeneral, ex);
+                    ope3 = new OpusException(ex.Message, OpusExceptionType.ServerGeneral, ex);
                 }
                 throw ope3;
             }           
@@ -597,7 +597,7 @@ namespace RALLAVIK.DataAccess.Dental
         /// Copies a contract returned by the service into the local database. A null contract
         /// clears the local one.
         /// </summary>
-        public DataSet UpdateDentalCareContractInfo_V3(RALLAVIK.DataAccess.Dental.TandenV3.SubscriptionShow2Type s, int patientActorID, string orgNo)
+        public DataSet UpdateDentalCareContractInfo_V3(OPUS.DataAccess.Dental.TandenV3.SubscriptionShow2Type s, int patientActorID, string orgNo)
         {
             if (s != null)
             {
@@ -755,10 +755,10 @@ namespace RALLAVIK.DataAccess.Dental
             }
         }
 
-        public RALLAVIK.DataAccess.Dental.TandenV3.ReceiptType FileSendAttachment_V3(int businessID, string clinicId, string orgNumber, string userId, string filename, string contentType, byte[] base64Content, string externalId, string transactionid, bool endflag, Guid requestId, System.Security.Cryptography.X509Certificates.X509Certificate2 cert)
+        public OPUS.DataAccess.Dental.TandenV3.ReceiptType FileSendAttachment_V3(int businessID, string clinicId, string orgNumber, string userId, string filename, string contentType, byte[] base64Content, string externalId, string transactionid, bool endflag, Guid requestId, System.Security.Cryptography.X509Certificates.X509Certificate2 cert)
         {
 
-            RALLAVIK.DataAccess.Dental.TandenV3.ReceiptType response = null;
+            OPUS.DataAccess.Dental.TandenV3.ReceiptType response = null;
 
             TandenServiceXmlWrapper_V3 ws = new TandenServiceXmlWrapper_V3(this.UrlEndpoint, WSDefaultTimeout);
 
@@ -768,8 +768,8 @@ namespace RALLAVIK.DataAccess.Dental
                 ws.RequireMtom = true;
                 ws.ClientCertificates.Add(cert);
 
-                RALLAVIK.DataAccess.Dental.TandenV3.SendAttachmentRequest2Type attachmentType = new RALLAVIK.DataAccess.Dental.TandenV3.SendAttachmentRequest2Type();
-                RALLAVIK.DataAccess.Dental.TandenV3.base64Binary c = new RALLAVIK.DataAccess.Dental.TandenV3.base64Binary();
+                OPUS.DataAccess.Dental.TandenV3.SendAttachmentRequest2Type attachmentType = new OPUS.DataAccess.Dental.TandenV3.SendAttachmentRequest2Type();
+                OPUS.DataAccess.Dental.TandenV3.base64Binary c = new OPUS.DataAccess.Dental.TandenV3.base64Binary();
                 c.contentType = contentType;
                 c.Value = base64Content;
 

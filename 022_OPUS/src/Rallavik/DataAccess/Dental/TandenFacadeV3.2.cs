@@ -3,23 +3,22 @@ using System.DirectoryServices;
 using System.Data;
 using System.Xml;
 using log4net;
-using RALLAVIK.Crypto;
-using RALLAVIK.DataAccess.Dental.TandenV3;
-using RALLAVIK.General;
-using SeFakAPI_v1;
+using OPUS.Crypto;
+using OPUS.DataAccess.Dental.TandenV3;
+using OPUS.General;
 using System.Windows.Forms;
 using System.Data.SqlClient;
 using System.Collections.Generic;
 using System.Security.Cryptography.X509Certificates;
 using System.Security.Cryptography;
 using System.Text.RegularExpressions;
-using RALLAVIK.Main;
+using OPUS.Main;
 using System.Linq;
 using System.Web.Services.Protocols;
 
 
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
     public partial class TandenFacade : Base
     {
@@ -90,13 +89,13 @@ namespace RALLAVIK.DataAccess.Dental
         /// Returnerar ett felobjekt med de fel som skickades från Försäkringskassans web service
         /// </summary>
         /// <param name="errorResponse"></param>
-        /// <returns>RALLAVIK.General.RallavikException</returns>
-        public RallavikException GetRallavikException_V3(ErrorResponseType errorResponse, bool createErrorMessage)
+        /// <returns>OPUS.General.OpusException</returns>
+        public OpusException GetOpusException_V3(ErrorResponseType errorResponse, bool createErrorMessage)
         {
             // An empty exception with no table rows is returned when errorResponse.error is null,
             // so callers must check ErrorTable.Rows.Count rather than rely on the result being
             // null.
-            RallavikException exception = new RallavikException("");
+            OpusException exception = new OpusException("");
             DataRow errorRow = null;
             string errorMessage = "";
             if (errorResponse.error != null)
@@ -111,7 +110,7 @@ namespace RALLAVIK.DataAccess.Dental
                         errorMessage += errorResponse.error[i].errortext + "\n";
                     }
                 }
-                exception = new RallavikException(errorMessage);
+                exception = new OpusException(errorMessage);
                 
                 // Skapa feltabell med alla fel som finns i affärsmeddelandet
                 for (int i = 0; i < errorResponse.error.Length; i++)
@@ -135,12 +134,12 @@ namespace RALLAVIK.DataAccess.Dental
         /// Returnerar ett felobjekt med de fel som skickades från Försäkringskassans web service
         /// </summary>
         /// <param name="errorResponse"></param>
-        /// <returns>RALLAVIK.General.RallavikException</returns>
-        public RallavikException GetRallavikException_V3(SoapException errorResponse, bool createErrorMessage)
+        /// <returns>OPUS.General.OpusException</returns>
+        public OpusException GetOpusException_V3(SoapException errorResponse, bool createErrorMessage)
         {
-            RallavikException exception = new RallavikException(errorResponse.Message, errorResponse);
-            exception.ExceptionType = RallavikExceptionType.WebService;
-            exception.ExceptionSubType = RallavikExceptionSubType.FKTVR2008;
+            OpusException exception = new OpusException(errorResponse.Message, errorResponse);
+            exception.ExceptionType = OpusExceptionType.WebService;
+            exception.ExceptionSubType = OpusExceptionSubType.FKTVR2008;
 
             DataRow errorRow = null;
             XmlNode errorNode = null;
@@ -223,7 +222,7 @@ namespace RALLAVIK.DataAccess.Dental
                                 {
                                     return 0;
                                 }
-                                else if (RALLAVIK.General.Functions.IsInteger(errorNode.ChildNodes[i].ChildNodes[y].FirstChild.Value))
+                                else if (OPUS.General.Functions.IsInteger(errorNode.ChildNodes[i].ChildNodes[y].FirstChild.Value))
                                 {
                                     return int.Parse(errorNode.ChildNodes[i].ChildNodes[y].FirstChild.Value);
                                 }
@@ -567,19 +566,19 @@ namespace RALLAVIK.DataAccess.Dental
             // call. Passing null throws NullReferenceException from Trim instead.
             if (orgNr.Trim() == "")
             {
-                throw new RallavikException(message + "(Organisationsnummer måste anges i företagets registerkort)", RallavikExceptionType.Tanden);
+                throw new OpusException(message + "(Organisationsnummer måste anges i företagets registerkort)", OpusExceptionType.Tanden);
             }
             if (userID.Trim() == "")
             {
-                throw new RallavikException(message + "(Opusanvändare saknar personnummer)", RallavikExceptionType.Tanden);
+                throw new OpusException(message + "(Opusanvändare saknar personnummer)", OpusExceptionType.Tanden);
             }
             if (clinicID.Trim() == "")
             {
-                throw new RallavikException(message + "(Klinik ID måste anges för aktiv klinik)", RallavikExceptionType.Tanden);
+                throw new OpusException(message + "(Klinik ID måste anges för aktiv klinik)", OpusExceptionType.Tanden);
             }
             if (dentistID.Trim() == "")
             {
-                throw new RallavikException(message + "(Personnummer för aktiv behandlare måste anges)", RallavikExceptionType.Tanden);
+                throw new OpusException(message + "(Personnummer för aktiv behandlare måste anges)", OpusExceptionType.Tanden);
             }
 
             return true;
@@ -647,7 +646,7 @@ namespace RALLAVIK.DataAccess.Dental
         /// <param name="patientID"></param>
         /// <param name="recordMessageStartTreatment"></param>
         /// <param name="recordMessageHighCost"></param>
-        public void UpdateSeFkPatientActorRecordMessage(int patientID, RALLAVIK.Main.RecordMessageType recordMessageStartTreatment, RALLAVIK.Main.RecordMessageType recordMessageHighCost)
+        public void UpdateSeFkPatientActorRecordMessage(int patientID, OPUS.Main.RecordMessageType recordMessageStartTreatment, OPUS.Main.RecordMessageType recordMessageHighCost)
         {
             TandenModifier counter = new TandenModifier();
             counter.LoginInfo = LoginInfo;
@@ -966,7 +965,7 @@ namespace RALLAVIK.DataAccess.Dental
             string password = "";
             byte[] cert = null;
             // GetCertificate returns null on any fetch error, so in that case this line throws
-            // NullReferenceException rather than the RallavikException below.
+            // NullReferenceException rather than the OpusException below.
             if (ds.Tables["Certificate"].Rows.Count != 0)
             {
                 DataRow row = ds.Tables["Certificate"].Rows[0];
@@ -988,7 +987,7 @@ namespace RALLAVIK.DataAccess.Dental
             }
             else
             {
-                throw new RallavikException("Certifikat saknas. Lägg in ett certifikat på det aktiva företagets registerkort.", RallavikExceptionType.Certificate, RallavikExceptionSubType.DataNotFound);
+                throw new OpusException("Certifikat saknas. Lägg in ett certifikat på det aktiva företagets registerkort.", OpusExceptionType.Certificate, OpusExceptionSubType.DataNotFound);
             }
 
 
@@ -1009,7 +1008,7 @@ namespace RALLAVIK.DataAccess.Dental
                 certificateInfo = certificateInfo.Replace("=", " = ");
                 return true;
             }
-            throw new RallavikException("Certifikatet är ogiltigt. Kontrollera lösenordsnyckeln i firmakortet", RallavikExceptionType.Certificate);
+            throw new OpusException("Certifikatet är ogiltigt. Kontrollera lösenordsnyckeln i firmakortet", OpusExceptionType.Certificate);
         }
 
         public int GetCertificateRemainingDays(int businessID)
@@ -1089,7 +1088,7 @@ namespace RALLAVIK.DataAccess.Dental
                 // in from another database and is rejected before the blob is even read.
                 if (((DateTime)row["DatabaseCreationDate"]) != ((DateTime)row["sysDbCreationDate"]))
                 {
-                    throw new RallavikException("Certificatet är ogiltigt!\n(certifikatet är inte skapat i denna databas)", RallavikExceptionType.Certificate);
+                    throw new OpusException("Certificatet är ogiltigt!\n(certifikatet är inte skapat i denna databas)", OpusExceptionType.Certificate);
                 }
 
                 if (row["Certificate"] != DBNull.Value)
@@ -1108,7 +1107,7 @@ namespace RALLAVIK.DataAccess.Dental
             }
             else
             {
-                throw new RallavikException("Certifikat saknas. Lägg in ett certifikat på det aktiva företagets registerkort.", RallavikExceptionType.Certificate, RallavikExceptionSubType.DataNotFound);
+                throw new OpusException("Certifikat saknas. Lägg in ett certifikat på det aktiva företagets registerkort.", OpusExceptionType.Certificate, OpusExceptionSubType.DataNotFound);
             }
 
 
@@ -1116,7 +1115,7 @@ namespace RALLAVIK.DataAccess.Dental
             {
                 return new X509Certificate2(cert, password, X509KeyStorageFlags.MachineKeySet);
             }
-            throw new RallavikException("Certifikatet är ogiltigt. Kontrollera lösenordsnyckeln i firmakortet", RallavikExceptionType.Certificate);
+            throw new OpusException("Certifikatet är ogiltigt. Kontrollera lösenordsnyckeln i firmakortet", OpusExceptionType.Certificate);
         }
 
         /// <summary>

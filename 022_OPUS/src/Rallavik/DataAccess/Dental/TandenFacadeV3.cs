@@ -5,13 +5,13 @@ using System.Data.SqlClient;
 using System.IO;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.Xml.Serialization;
-using RALLAVIK.BusinessLogic.Controllers;
-using RALLAVIK.BusinessLogic.Helpers;
-using RALLAVIK.DataAccess.Dental.TandenV7;
-using RALLAVIK.General;
-using RALLAVIK.Main;
+using OPUS.BusinessLogic.Controllers;
+using OPUS.BusinessLogic.Helpers;
+using OPUS.DataAccess.Dental.TandenV7;
+using OPUS.General;
+using OPUS.Main;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
     public partial class TandenFacade : Base
     {
@@ -292,7 +292,7 @@ namespace RALLAVIK.DataAccess.Dental
             TandenFetcher fetcher = new TandenFetcher();
             fetcher.LoginInfo = this.LoginInfo;
 
-            return fetcher.GetSentAttachementsByBusinessID_V3(businessID, RALLAVIK.Main.FKResoponseType.Error);
+            return fetcher.GetSentAttachementsByBusinessID_V3(businessID, OPUS.Main.FKResoponseType.Error);
         }
 
         private DataSet GetAttachmentResponse_V7(int businessID)
@@ -307,7 +307,7 @@ namespace RALLAVIK.DataAccess.Dental
 
             MemoryStream tempMemStream = null;
             Object obj = null;
-            RALLAVIK.DataAccess.Dental.TandenV7.SendAttachmentResponse2Type attachmentResponse = null;
+            OPUS.DataAccess.Dental.TandenV7.SendAttachmentResponse2Type attachmentResponse = null;
             DataSet ds = fetcher.GetUnhandeledMessagesByBusinessID_V3(businessID, FKResoponseType.SendAttachmentResponse, guid);
             DataSet dsToReturn = new DataSet();
             dsToReturn.Tables.Add(new DataTable("AttachmentResponse"));
@@ -319,12 +319,12 @@ namespace RALLAVIK.DataAccess.Dental
             for (int count = 0; count < ds.Tables["SeFKResponseMessage"].Rows.Count; count++)
             {
                 nyRad = null;
-                XmlSerializer ser = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV7.GetMessageResponseType));
+                XmlSerializer ser = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV7.GetMessageResponseType));
                 BinaryFormatter bf = new BinaryFormatter();
                 bf.Binder = new BusinessLogicSerializationBinder();
                 tempMemStream = new MemoryStream((byte[])ds.Tables["SeFKResponseMessage"].Rows[count]["XMLMessage"]);
                 obj = bf.Deserialize(tempMemStream);
-                attachmentResponse = (RALLAVIK.DataAccess.Dental.TandenV7.SendAttachmentResponse2Type)GetMessageResponseType_V7(obj).Item;
+                attachmentResponse = (OPUS.DataAccess.Dental.TandenV7.SendAttachmentResponse2Type)GetMessageResponseType_V7(obj).Item;
                 tempMemStream.Close();
 
                 if (attachmentResponse.requestid != Guid.Empty.ToString())
@@ -646,7 +646,7 @@ namespace RALLAVIK.DataAccess.Dental
         #region Test Round Trip OK
         public Guid TandenTestRoundTrip_V7(string strUserSSN, int businessID, String organizationNo, string clinicID, string dentistID)
         {
-            RALLAVIK.DataAccess.Dental.TandenV7.ResponseType tt = null;
+            OPUS.DataAccess.Dental.TandenV7.ResponseType tt = null;
             if (this.VerifyData_V7(organizationNo, strUserSSN, clinicID, dentistID) == false)
             {
                 return Guid.Empty;
@@ -670,16 +670,16 @@ namespace RALLAVIK.DataAccess.Dental
             }
             catch (Exception ex)
             {
-                throw this.GetRallavikException(ex);
+                throw this.GetOpusException(ex);
             }
             if (tt == null)
             {
-                throw new RallavikException("The webservice returned null-value!", RallavikExceptionType.WebService);
+                throw new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
             }
 
-            if (tt.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV7.ErrorResponseType))
+            if (tt.GetType() == typeof(OPUS.DataAccess.Dental.TandenV7.ErrorResponseType))
             {
-                throw this.GetRallavikException_V7(((RALLAVIK.DataAccess.Dental.TandenV7.ErrorResponseType)tt), true);
+                throw this.GetOpusException_V7(((OPUS.DataAccess.Dental.TandenV7.ErrorResponseType)tt), true);
             }
             return new Guid(tt.requestid);
 
@@ -698,7 +698,7 @@ namespace RALLAVIK.DataAccess.Dental
 
             MemoryStream tempMemStream = null;
             Object obj = null;
-            RALLAVIK.DataAccess.Dental.TandenV7.TestRoundTripResponseType testRoundTripResponse = null;
+            OPUS.DataAccess.Dental.TandenV7.TestRoundTripResponseType testRoundTripResponse = null;
 
             DataSet ds = fetcher.GetUnhandeledMessagesByBusinessID_V3(businessID, FKResoponseType.TestRoundTrip);
 
@@ -715,12 +715,12 @@ namespace RALLAVIK.DataAccess.Dental
                 nyRad = dsToReturn.Tables["TestRoundTripResponse"].NewRow();
 
 
-                XmlSerializer ser = new XmlSerializer(typeof(RALLAVIK.DataAccess.Dental.TandenV7.ResponseType));
+                XmlSerializer ser = new XmlSerializer(typeof(OPUS.DataAccess.Dental.TandenV7.ResponseType));
                 BinaryFormatter bf = new BinaryFormatter();
                 bf.Binder = new BusinessLogicSerializationBinder();
                 tempMemStream = new MemoryStream((byte[])ds.Tables["SeFKResponseMessage"].Rows[count]["XMLMessage"]);
                 obj = bf.Deserialize(tempMemStream);
-                testRoundTripResponse = (RALLAVIK.DataAccess.Dental.TandenV7.TestRoundTripResponseType)GetMessageResponseType_V7(obj).Item;
+                testRoundTripResponse = (OPUS.DataAccess.Dental.TandenV7.TestRoundTripResponseType)GetMessageResponseType_V7(obj).Item;
                 tempMemStream.Close();
 
                 nyRad["RequestID"] = new Guid(testRoundTripResponse.requestid);

@@ -10,13 +10,12 @@ using System.Data;
 using System.Data.SqlClient;
 using System.Runtime.Serialization.Formatters.Binary;
 
-using RALLAVIK.General;
-using RALLAVIK.Main;
-using RALLAVIK.DataAccess.Dental.TandenV5;
-using RALLAVIK.DataAccess.Actors;
-using RALLAVIK.BusinessLogic.Helpers;
+using OPUS.General;
+using OPUS.Main;
+using OPUS.DataAccess.Dental.TandenV5;
+using OPUS.BusinessLogic.Helpers;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
     /// <summary>
     /// This class represents all the queries against Jeeves/Tanden
@@ -94,17 +93,17 @@ namespace RALLAVIK.DataAccess.Dental
             }
             catch (Exception e)
             {
-                throw GetRallavikException(e);
+                throw GetOpusException(e);
             }
 
             // Hantera svar
             if (response == null)
             {
-                throw new RallavikException("The webservice returned null-value!", RallavikExceptionType.WebService);
+                throw new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
             }
             if (response.GetType() == typeof(ErrorResponseType)) 
             {
-                throw GetRallavikException_V5((ErrorResponseType)response, true);
+                throw GetOpusException_V5((ErrorResponseType)response, true);
             }
             // Returnera resultat som en GUID
             return new Guid(response.requestid);
@@ -208,7 +207,7 @@ namespace RALLAVIK.DataAccess.Dental
             }
             catch (Exception e)
             {
-                throw GetRallavikException(e);
+                throw GetOpusException(e);
             }
 
             return result;
@@ -414,7 +413,7 @@ namespace RALLAVIK.DataAccess.Dental
             }
             catch (Exception e)
             {
-                throw GetRallavikException(e);
+                throw GetOpusException(e);
             }
         }
 
@@ -581,7 +580,7 @@ namespace RALLAVIK.DataAccess.Dental
             }
             catch (Exception e)
             {
-                throw GetRallavikException(e);
+                throw GetOpusException(e);
             }
         }
 
@@ -590,20 +589,20 @@ namespace RALLAVIK.DataAccess.Dental
         /// </summary>
         /// <param name="response"></param>
         /// <returns></returns>
-        private RALLAVIK.Main.FKResponseResultType GetSubmitClaimResponseType(GetMessageResponseType response)
+        private OPUS.Main.FKResponseResultType GetSubmitClaimResponseType(GetMessageResponseType response)
         {
-            RALLAVIK.Main.FKResponseResultType retval = RALLAVIK.Main.FKResponseResultType.OK;
+            OPUS.Main.FKResponseResultType retval = OPUS.Main.FKResponseResultType.OK;
 
             if (response.Item.GetType().Equals(typeof(ErrorMessageType)))
             {
                 
                 if (((ErrorMessageType)response.Item).error[0].errorcode == "002")
                 {
-                    retval = RALLAVIK.Main.FKResponseResultType.TechnicalError;
+                    retval = OPUS.Main.FKResponseResultType.TechnicalError;
                 }
                 else
                 {
-                    retval = RALLAVIK.Main.FKResponseResultType.NotOk;
+                    retval = OPUS.Main.FKResponseResultType.NotOk;
                 }
             }
             else if (response.Item.GetType() == (typeof(ClaimResponseType)))
@@ -612,7 +611,7 @@ namespace RALLAVIK.DataAccess.Dental
 
                 if (resp.failedreimbursement.Length != 0)
                 {
-                    retval = RALLAVIK.Main.FKResponseResultType.NotOk;
+                    retval = OPUS.Main.FKResponseResultType.NotOk;
                 }
             }
             else if (response.Item.GetType() == (typeof(SubmitClaimResponse3Type)))
@@ -621,11 +620,11 @@ namespace RALLAVIK.DataAccess.Dental
 
                 if (sd_response.claimstatus == ClaimStatusType.D)
                 {
-                    retval = RALLAVIK.Main.FKResponseResultType.NotOk;
+                    retval = OPUS.Main.FKResponseResultType.NotOk;
                 }
                 else if (sd_response.claimstatus == ClaimStatusType.M)
                 {
-                    retval = RALLAVIK.Main.FKResponseResultType.ManualHandling;
+                    retval = OPUS.Main.FKResponseResultType.ManualHandling;
                 }
             }
             else if (response.Item.GetType() == (typeof(SubmitClaimResponse4Type)))
@@ -634,11 +633,11 @@ namespace RALLAVIK.DataAccess.Dental
 
                 if (sd_response.claimstatus == ClaimStatusType.D)
                 {
-                    retval = RALLAVIK.Main.FKResponseResultType.NotOk;
+                    retval = OPUS.Main.FKResponseResultType.NotOk;
                 }
                 else if (sd_response.claimstatus == ClaimStatusType.M)
                 {
-                    retval = RALLAVIK.Main.FKResponseResultType.ManualHandling;
+                    retval = OPUS.Main.FKResponseResultType.ManualHandling;
                 }
             }
             return retval;
@@ -657,7 +656,7 @@ namespace RALLAVIK.DataAccess.Dental
         public Guid TandenSubmitDentalcareContract_V5(DataRow contractRow, List<string> diagnosisList, string strUserSSN, Int32 businessID,
                                                       string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
-            RallavikException exception = null;
+            OpusException exception = null;
             ResponseType response = null;
 
             TandenModifier modifier = new TandenModifier();
@@ -743,16 +742,16 @@ namespace RALLAVIK.DataAccess.Dental
 
                 if (response == null)
                 {
-                    exception = new RallavikException("The webservice returned null-value!", RallavikExceptionType.WebService);
+                    exception = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
                 }
                 else if (response.GetType() == typeof(ErrorResponseType)) // If it is a Tanden error message
                 {
-                    exception = GetRallavikException_V5((ErrorResponseType)response, true);
+                    exception = GetOpusException_V5((ErrorResponseType)response, true);
                 }
             }
             catch (Exception e)
             {
-                throw GetRallavikException(e);
+                throw GetOpusException(e);
             }
 
             if (exception != null)
@@ -786,7 +785,7 @@ namespace RALLAVIK.DataAccess.Dental
         public Guid TandenModifyDentalCareContract_V5(DataRow contractRow, string strUserSSN, Int32 businessID, 
                                                       string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
-            RallavikException exception = null;
+            OpusException exception = null;
             ResponseType response = null;
 
             TandenModifier modifier = new TandenModifier();
@@ -863,16 +862,16 @@ namespace RALLAVIK.DataAccess.Dental
                 response = tanden.FKTVSubscriptionDentalCarev4(requestData);//Trac #5035
                 if (response == null)
                 {
-                    exception = new RallavikException("The webservice returned null-value!", RallavikExceptionType.WebService);
+                    exception = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
                 }
                 else if (response.GetType() == typeof(ErrorResponseType)) // If it is a Tanden error message
                 {
-                    exception = GetRallavikException_V5((ErrorResponseType)response, true);
+                    exception = GetOpusException_V5((ErrorResponseType)response, true);
                 }
             }
             catch (Exception e)
             {
-                throw GetRallavikException(e);
+                throw GetOpusException(e);
             }
 
             if (exception != null)

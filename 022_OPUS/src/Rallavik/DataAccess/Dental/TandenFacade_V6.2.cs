@@ -5,12 +5,12 @@ using System.Runtime.Serialization.Formatters.Binary;
 using System.Web.Services.Protocols;
 using System.Xml;
 using System.Xml.Serialization;
-using RALLAVIK.DataAccess.Dental.TandenV6;
-using RALLAVIK.General;
-using RALLAVIK.Main;
-using RALLAVIK.BusinessLogic.Helpers;
+using OPUS.DataAccess.Dental.TandenV6;
+using OPUS.General;
+using OPUS.Main;
+using OPUS.BusinessLogic.Helpers;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
    public partial class TandenFacade : Base
     {
@@ -622,19 +622,19 @@ namespace RALLAVIK.DataAccess.Dental
         }
 		#endregion
 
-       #region GetRallavikException_V6 (+ overload)
+       #region GetOpusException_V6 (+ overload)
         /// <summary>
-        /// Creates an RallavikException from a SOAP fault, with one error row per error element
+        /// Creates an OpusException from a SOAP fault, with one error row per error element
         /// in the FK.TV.ErrorResponse detail.
         /// </summary>
         /// <param name="errorResponse"></param>
         /// <param name="createErrorMessage"></param>
         /// <returns></returns>
-        public RallavikException GetRallavikException_V6(SoapException errorResponse, bool createErrorMessage)
+        public OpusException GetOpusException_V6(SoapException errorResponse, bool createErrorMessage)
         {
-            RallavikException oe = new RallavikException(errorResponse.Message + "\n" + errorResponse.Detail.InnerText, errorResponse);
-            oe.ExceptionType = RallavikExceptionType.WebService;
-            oe.ExceptionSubType = RallavikExceptionSubType.FKTVR2008;
+            OpusException oe = new OpusException(errorResponse.Message + "\n" + errorResponse.Detail.InnerText, errorResponse);
+            oe.ExceptionType = OpusExceptionType.WebService;
+            oe.ExceptionSubType = OpusExceptionSubType.FKTVR2008;
 
             DataRow newRow = null;
             XmlNode detailNode = null;
@@ -679,9 +679,9 @@ namespace RALLAVIK.DataAccess.Dental
             return oe;
         }
 
-       public RallavikException GetRallavikException_V6(ErrorResponseType errorResponse, bool createErrorMessage)
+       public OpusException GetOpusException_V6(ErrorResponseType errorResponse, bool createErrorMessage)
        {
-           RallavikException oe = new RallavikException("");
+           OpusException oe = new OpusException("");
            DataRow newRow = null;
            string message = "";
 
@@ -695,7 +695,7 @@ namespace RALLAVIK.DataAccess.Dental
                    }
                }
 
-               oe = new RallavikException(message);
+               oe = new OpusException(message);
 
                for (int i = 0; i < errorResponse.error.Length; i++)
                {

@@ -7,13 +7,13 @@ using System.ServiceModel;
 using System.Web;
 using System.Collections.Concurrent;
 using System.Web.Services.Protocols;
-using RALLAVIK.General;
-using RALLAVIK.Main;
-using RALLAVIK.BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Tanden;
-using ExtensionMethods = RALLAVIK.General.ExtensionMethods;
-using ClaimStatusType = RALLAVIK.DataAccess.Dental.TandenV6.ClaimStatusType;
+using OPUS.General;
+using OPUS.Main;
+using OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Tanden;
+using ExtensionMethods = OPUS.General.ExtensionMethods;
+using ClaimStatusType = OPUS.DataAccess.Dental.TandenV6.ClaimStatusType;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
 	/// <summary>
 	/// Handles dentalcare in TandenFacade.
@@ -23,43 +23,43 @@ namespace RALLAVIK.DataAccess.Dental
 		/// <summary>
 		/// Returns an enum performing a translation for the message content returned from FK from submitclaim. 
 		/// </summary>
-		private RALLAVIK.Main.FKResponseResultType GetSubmitClaimResponseType(RALLAVIK.DataAccess.Dental.TandenV6.GetMessageResponseType response)
+		private OPUS.Main.FKResponseResultType GetSubmitClaimResponseType(OPUS.DataAccess.Dental.TandenV6.GetMessageResponseType response)
 		{
 			// Starts as OK, so an Item of any type not tested below, or a claim status other than
 			// D or M, is reported as OK.
 			FKResponseResultType responseResultType = FKResponseResultType.OK;
 			// The outcome depends on the runtime type of response.Item. Exact type comparison is
 			// used, so a subclass of a listed type is not matched and stays OK.
-			if (response.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV6.ErrorMessageType))
+			if (response.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV6.ErrorMessageType))
 			{
 				// Only the first error entry decides the outcome. Error code "002" maps to
 				// TechnicalError and every other code to NotOk. An empty error array throws here.
-				if (((RALLAVIK.DataAccess.Dental.TandenV6.ErrorMessageType)response.Item).error[0].errorcode == "002")
+				if (((OPUS.DataAccess.Dental.TandenV6.ErrorMessageType)response.Item).error[0].errorcode == "002")
 					responseResultType = FKResponseResultType.TechnicalError;
 				else
 					responseResultType = FKResponseResultType.NotOk;
 			}
-			else if (response.Item.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV6.ClaimResponseType))
+			else if (response.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV6.ClaimResponseType))
 			{
 				// A single failed reimbursement makes the whole response NotOk, even if other
 				// reimbursements succeeded.
-				if (((RALLAVIK.DataAccess.Dental.TandenV6.ClaimResponseType)response.Item).failedreimbursement.Length > 0)
+				if (((OPUS.DataAccess.Dental.TandenV6.ClaimResponseType)response.Item).failedreimbursement.Length > 0)
 					responseResultType = FKResponseResultType.NotOk;
 			}
-			else if (response.Item.GetType() == typeof (RALLAVIK.DataAccess.Dental.TandenV6.SubmitClaimResponse3Type))
+			else if (response.Item.GetType() == typeof (OPUS.DataAccess.Dental.TandenV6.SubmitClaimResponse3Type))
 			{
-				var res = (RALLAVIK.DataAccess.Dental.TandenV6.SubmitClaimResponse3Type)response.Item;
+				var res = (OPUS.DataAccess.Dental.TandenV6.SubmitClaimResponse3Type)response.Item;
 				// Claim status D maps to NotOk and M to ManualHandling. Any other status keeps OK.
 				if (res.claimstatus == ClaimStatusType.D)
 					responseResultType = FKResponseResultType.NotOk;
 				else if (res.claimstatus == ClaimStatusType.M)
 					responseResultType = FKResponseResultType.ManualHandling;
 			}
-			else if (response.Item.GetType() == typeof (RALLAVIK.DataAccess.Dental.TandenV6.SubmitClaimResponse4Type))
+			else if (response.Item.GetType() == typeof (OPUS.DataAccess.Dental.TandenV6.SubmitClaimResponse4Type))
 			{
 				// Same status mapping as the Response3 type, kept separate because the two types
 				// are distinct.
-				var res = (RALLAVIK.DataAccess.Dental.TandenV6.SubmitClaimResponse4Type)response.Item;
+				var res = (OPUS.DataAccess.Dental.TandenV6.SubmitClaimResponse4Type)response.Item;
 				if (res.claimstatus == ClaimStatusType.D)
 					responseResultType = FKResponseResultType.NotOk;
 				else if (res.claimstatus == ClaimStatusType.M)
@@ -78,25 +78,25 @@ namespace RALLAVIK.DataAccess.Dental
 		public Guid TandenSubmitDentalcareContract_V6(DataRow contractRow, List<string> diagnosisList, string strUserSSN, int businessID
 			, string country, string displayedPersonalNo, string euCertificate, string passportNo )
 		{
-			RallavikException fkException = null;
-			RALLAVIK.DataAccess.Dental.TandenV6.ResponseType response = null;
+			OpusException fkException = null;
+			OPUS.DataAccess.Dental.TandenV6.ResponseType response = null;
 			TandenModifier tanden = new TandenModifier();
 			tanden.LoginInfo = this.LoginInfo;
 			
 			try
 			{
-				string strOrgNumber = RALLAVIK.General.Functions.NotDBNullString(contractRow["OrganizationNumber"]);
+				string strOrgNumber = OPUS.General.Functions.NotDBNullString(contractRow["OrganizationNumber"]);
 				string strPatient = strUserSSN;
 				// If verification fails, the method returns Guid.Empty and sends no request.
 				if (!VerifyData_V6(strOrgNumber, strPatient, Functions.NotDBNullInt(contractRow["ClinicID"]).ToString(), "193801033907"))
 					return Guid.Empty;
 
-				RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type submitDentalContract = new RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type();
-				RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDefinition2Type subscription = new RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDefinition2Type();
-				RALLAVIK.DataAccess.Dental.TandenV6.ATBUsageType2 atbUsage = new RALLAVIK.DataAccess.Dental.TandenV6.ATBUsageType2();
-				RALLAVIK.DataAccess.Dental.TandenV6.TandenService tService = new RALLAVIK.DataAccess.Dental.TandenV6.TandenService(UrlEndpoint, WSCriticalTimeout);
+				OPUS.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type submitDentalContract = new OPUS.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type();
+				OPUS.DataAccess.Dental.TandenV6.SubscriptionDefinition2Type subscription = new OPUS.DataAccess.Dental.TandenV6.SubscriptionDefinition2Type();
+				OPUS.DataAccess.Dental.TandenV6.ATBUsageType2 atbUsage = new OPUS.DataAccess.Dental.TandenV6.ATBUsageType2();
+				OPUS.DataAccess.Dental.TandenV6.TandenService tService = new OPUS.DataAccess.Dental.TandenV6.TandenService(UrlEndpoint, WSCriticalTimeout);
 				tService.ClientCertificates.Add(GetTandenCertificate_V6(businessID));
-				RALLAVIK.DataAccess.Dental.TandenV6.ItemChoiceType5 itemChoiceType = RALLAVIK.DataAccess.Dental.TandenV6.ItemChoiceType5.socialsecuritynumber;
+				OPUS.DataAccess.Dental.TandenV6.ItemChoiceType5 itemChoiceType = OPUS.DataAccess.Dental.TandenV6.ItemChoiceType5.socialsecuritynumber;
 
 				// itemChoiceType is passed by ref and may be changed from socialsecuritynumber, so
 				// it must be assigned to ItemElementName together with the returned value.
@@ -121,7 +121,7 @@ namespace RALLAVIK.DataAccess.Dental
 				submitDentalContract.vendorname = _vendorname;
 				// Only dashes are removed from the user id, not spaces.
 				submitDentalContract.userid = strUserSSN.Replace("-", "");
-				submitDentalContract.shsinvokedinterface = RALLAVIK.DataAccess.Dental.TandenV6.RequestTypeShsinvokedinterface.SubscriptionDentalCarev4.ToString();
+				submitDentalContract.shsinvokedinterface = OPUS.DataAccess.Dental.TandenV6.RequestTypeShsinvokedinterface.SubscriptionDentalCarev4.ToString();
 				submitDentalContract.Item = sItemValue;
 				submitDentalContract.ItemElementName = itemChoiceType;
 				submitDentalContract.externalid = contractRow["SeDentalCareContractMessageID"].ToString();
@@ -131,7 +131,7 @@ namespace RALLAVIK.DataAccess.Dental
 					submitDentalContract.stbcause = contractRow["STBCause"].ToString();
 
 				// These are direct casts, so a DBNull StartDate or EndDate throws
-				// InvalidCastException. It is then rethrown through GetRallavikException.
+				// InvalidCastException. It is then rethrown through GetOpusException.
 				subscription.startdate = (DateTime)contractRow["StartDate"];
 				subscription.enddate = (DateTime)contractRow["EndDate"];
 
@@ -167,21 +167,21 @@ namespace RALLAVIK.DataAccess.Dental
 				response = tService.FKTVSubscriptionDentalCarev4(submitDentalContract);
 
 				// Service-level failures are only recorded here and thrown after the catch block.
-				// This keeps them from being rewrapped by GetRallavikException.
+				// This keeps them from being rewrapped by GetOpusException.
 				if (response == null)
 				{
-					fkException = new RallavikException("The webservice returned null-value!",
-						RallavikExceptionType.WebService);
+					fkException = new OpusException("The webservice returned null-value!",
+						OpusExceptionType.WebService);
 				}
-				else if (response.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV6.ErrorResponseType))
+				else if (response.GetType() == typeof(OPUS.DataAccess.Dental.TandenV6.ErrorResponseType))
 				{
-					RALLAVIK.DataAccess.Dental.TandenV6.ErrorResponseType oError = (RALLAVIK.DataAccess.Dental.TandenV6.ErrorResponseType)response;
-					fkException = GetRallavikException_V6(oError, true);
+					OPUS.DataAccess.Dental.TandenV6.ErrorResponseType oError = (OPUS.DataAccess.Dental.TandenV6.ErrorResponseType)response;
+					fkException = GetOpusException_V6(oError, true);
 				}
 			}
 			catch (Exception exc)
 			{
-				throw GetRallavikException(exc);
+				throw GetOpusException(exc);
 			}
 
 			// From here on the service has accepted the request. If the local save below fails,
@@ -225,15 +225,15 @@ namespace RALLAVIK.DataAccess.Dental
 		public Guid TandenModifyDentalCareContract_V6(DataRow contractRow, string strUserSSN, int businessID,
 		string country, string displayedPersonalNo, string euCertificate, string passportNo)
 		{
-			RallavikException fkException = null;
-			RALLAVIK.DataAccess.Dental.TandenV6.ResponseType response = null;
+			OpusException fkException = null;
+			OPUS.DataAccess.Dental.TandenV6.ResponseType response = null;
 			TandenModifier tanden = new TandenModifier();
 			tanden.LoginInfo = this.LoginInfo;
 
 
 			try
 			{
-				string strOrgNumber = RALLAVIK.General.Functions.NotDBNullString(contractRow["OrganizationNumber"]);
+				string strOrgNumber = OPUS.General.Functions.NotDBNullString(contractRow["OrganizationNumber"]);
 				string strPatient = strUserSSN;
 				// Same precondition check as the submit method; on failure nothing is sent.
 				if (!VerifyData_V6(strOrgNumber, strPatient, Functions.NotDBNullInt(contractRow["ClinicID"]).ToString(), "193801033907"))
@@ -253,12 +253,12 @@ namespace RALLAVIK.DataAccess.Dental
 				if (cancelContract == null && changedEndDate == null)
 					return Guid.Empty;
 
-				RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type modifyDentalContract = new
-				RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type();
-				RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDefinition4Type subscription = new RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDefinition4Type();
-				RALLAVIK.DataAccess.Dental.TandenV6.TandenService tService = new RALLAVIK.DataAccess.Dental.TandenV6.TandenService(UrlEndpoint, WSCriticalTimeout);
+				OPUS.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type modifyDentalContract = new
+				OPUS.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type();
+				OPUS.DataAccess.Dental.TandenV6.SubscriptionDefinition4Type subscription = new OPUS.DataAccess.Dental.TandenV6.SubscriptionDefinition4Type();
+				OPUS.DataAccess.Dental.TandenV6.TandenService tService = new OPUS.DataAccess.Dental.TandenV6.TandenService(UrlEndpoint, WSCriticalTimeout);
 				tService.ClientCertificates.Add(GetTandenCertificate_V6(businessID));
-				RALLAVIK.DataAccess.Dental.TandenV6.ItemChoiceType5 itemChoiceType = RALLAVIK.DataAccess.Dental.TandenV6.ItemChoiceType5.socialsecuritynumber;
+				OPUS.DataAccess.Dental.TandenV6.ItemChoiceType5 itemChoiceType = OPUS.DataAccess.Dental.TandenV6.ItemChoiceType5.socialsecuritynumber;
 
 				string sItemValue = GetPatientIdentity_V6((int)contractRow["PatientActor_ID"], ref itemChoiceType, country, displayedPersonalNo, euCertificate, passportNo);
 
@@ -273,7 +273,7 @@ namespace RALLAVIK.DataAccess.Dental
 				modifyDentalContract.clinicid = contractRow["ClinicID"].ToString();
 				modifyDentalContract.vendorname = _vendorname;
 				modifyDentalContract.userid = strUserSSN.Replace("-", "");
-				modifyDentalContract.shsinvokedinterface = RALLAVIK.DataAccess.Dental.TandenV6.RequestTypeShsinvokedinterface.SubscriptionDentalCarev4.ToString();
+				modifyDentalContract.shsinvokedinterface = OPUS.DataAccess.Dental.TandenV6.RequestTypeShsinvokedinterface.SubscriptionDentalCarev4.ToString();
 				modifyDentalContract.Item = sItemValue;
 				modifyDentalContract.ItemElementName = itemChoiceType;
 				modifyDentalContract.externalid = contractRow["SeDentalCareContractMessageID"].ToString();
@@ -289,20 +289,20 @@ namespace RALLAVIK.DataAccess.Dental
 
 				if (response == null)
 				{
-					fkException = new RallavikException("The webservice returned null-value!",
-						RallavikExceptionType.WebService);
+					fkException = new OpusException("The webservice returned null-value!",
+						OpusExceptionType.WebService);
 				}
-				else if (response.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV6.ErrorResponseType))
+				else if (response.GetType() == typeof(OPUS.DataAccess.Dental.TandenV6.ErrorResponseType))
 				{
-					RALLAVIK.DataAccess.Dental.TandenV6.ErrorResponseType oError = (RALLAVIK.DataAccess.Dental.TandenV6.ErrorResponseType)response;
+					OPUS.DataAccess.Dental.TandenV6.ErrorResponseType oError = (OPUS.DataAccess.Dental.TandenV6.ErrorResponseType)response;
 					// The error is thrown after the catch so its message is not wrapped a second
 					// time.
-					fkException = GetRallavikException_V6(oError, true);
+					fkException = GetOpusException_V6(oError, true);
 				}
 			}
 			catch (Exception exc)
 			{
-				throw GetRallavikException(exc);
+				throw GetOpusException(exc);
 			}
 
 			if (fkException != null) throw fkException;
@@ -338,8 +338,8 @@ namespace RALLAVIK.DataAccess.Dental
 		, string country, string displayedPersonalNo, string euCertificate, string passportNo)
 		{
 
-			RallavikException fkException = null;
-			RALLAVIK.DataAccess.Dental.TandenV6.ResponseType response = null;
+			OpusException fkException = null;
+			OPUS.DataAccess.Dental.TandenV6.ResponseType response = null;
 			TandenModifier tanden = new TandenModifier();
 			tanden.LoginInfo = this.LoginInfo;
 
@@ -349,13 +349,13 @@ namespace RALLAVIK.DataAccess.Dental
 				// instead.
 				if (ds.Tables["SEDentalCareContract"].Rows.Count < 1) return Guid.Empty;
 
-				RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type updateSubscription = new RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type();
-				RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionPayment4Type subscription = new RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionPayment4Type();
-				RALLAVIK.DataAccess.Dental.TandenV6.ATBUsageType2 atbUsage = new RALLAVIK.DataAccess.Dental.TandenV6.ATBUsageType2();
-				RALLAVIK.DataAccess.Dental.TandenV6.TandenService tService = new RALLAVIK.DataAccess.Dental.TandenV6.TandenService(UrlEndpoint, WSCriticalTimeout);
+				OPUS.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type updateSubscription = new OPUS.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationRequest4Type();
+				OPUS.DataAccess.Dental.TandenV6.SubscriptionPayment4Type subscription = new OPUS.DataAccess.Dental.TandenV6.SubscriptionPayment4Type();
+				OPUS.DataAccess.Dental.TandenV6.ATBUsageType2 atbUsage = new OPUS.DataAccess.Dental.TandenV6.ATBUsageType2();
+				OPUS.DataAccess.Dental.TandenV6.TandenService tService = new OPUS.DataAccess.Dental.TandenV6.TandenService(UrlEndpoint, WSCriticalTimeout);
 				tService.ClientCertificates.Add(GetTandenCertificate_V6(businessID));
 
-				RALLAVIK.DataAccess.Dental.TandenV6.ItemChoiceType5 itemChoiceType = RALLAVIK.DataAccess.Dental.TandenV6.ItemChoiceType5.socialsecuritynumber;
+				OPUS.DataAccess.Dental.TandenV6.ItemChoiceType5 itemChoiceType = OPUS.DataAccess.Dental.TandenV6.ItemChoiceType5.socialsecuritynumber;
 				string sItemValue = "";
 
 				/* Only update with changes in first SeDentalCareContract-row */
@@ -374,7 +374,7 @@ namespace RALLAVIK.DataAccess.Dental
 				updateSubscription.clinicid = drContractRow["CliniCID"].ToString();
 				updateSubscription.vendorname = _vendorname;
 				updateSubscription.userid = strUserSSN.Replace("-", "");
-				updateSubscription.shsinvokedinterface = RALLAVIK.DataAccess.Dental.TandenV6.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
+				updateSubscription.shsinvokedinterface = OPUS.DataAccess.Dental.TandenV6.RequestTypeShsinvokedinterface.SubscriptionDentalCarev3.ToString();
 				updateSubscription.Item = sItemValue;
 				updateSubscription.ItemElementName = itemChoiceType;
 				updateSubscription.externalid = drContractRow["SeDentalCareContractMessageID"].ToString();
@@ -403,18 +403,18 @@ namespace RALLAVIK.DataAccess.Dental
 
 				if (response == null)
 				{
-					fkException = new RallavikException("The webservice returned null-value!",
-						RallavikExceptionType.WebService);
+					fkException = new OpusException("The webservice returned null-value!",
+						OpusExceptionType.WebService);
 				}
-				else if (response.GetType() == typeof(RALLAVIK.DataAccess.Dental.TandenV6.ErrorResponseType))
+				else if (response.GetType() == typeof(OPUS.DataAccess.Dental.TandenV6.ErrorResponseType))
 				{
-					RALLAVIK.DataAccess.Dental.TandenV6.ErrorResponseType oError = (RALLAVIK.DataAccess.Dental.TandenV6.ErrorResponseType)response;
-					fkException = GetRallavikException_V6(oError, true);
+					OPUS.DataAccess.Dental.TandenV6.ErrorResponseType oError = (OPUS.DataAccess.Dental.TandenV6.ErrorResponseType)response;
+					fkException = GetOpusException_V6(oError, true);
 				}
 			}
 			catch (Exception exc)
 			{
-				throw GetRallavikException(exc);
+				throw GetOpusException(exc);
 			}
 
 			if (fkException != null) throw fkException;
@@ -578,7 +578,7 @@ namespace RALLAVIK.DataAccess.Dental
 		/// Updates a dentalcarecontract for a patient based on the response.
 		/// It then returns the changed dataset. 
 		/// </summary>
-		public DataSet UpdateDentalCareContractInfo_V6(RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionShow3Type subscription,
+		public DataSet UpdateDentalCareContractInfo_V6(OPUS.DataAccess.Dental.TandenV6.SubscriptionShow3Type subscription,
 			int patientActorID, string orgNo)
 		{
 			if (subscription != null)
@@ -809,11 +809,11 @@ namespace RALLAVIK.DataAccess.Dental
 		/// Sends a file attachment to the service.
 		/// </summary>
 		/// <returns>The receipt returned by the service.</returns>
-		public RALLAVIK.DataAccess.Dental.TandenV6.ReceiptType FileSendAttachment_V6(int businessID,  string clinicId, string orgNumber, string userId, string filename, string contentType,
+		public OPUS.DataAccess.Dental.TandenV6.ReceiptType FileSendAttachment_V6(int businessID,  string clinicId, string orgNumber, string userId, string filename, string contentType,
 			byte[] base64Content, string externalId, string transactionid,
 			 bool endflag, Guid requestId, System.Security.Cryptography.X509Certificates.X509Certificate2 cert)
 		{
-			RALLAVIK.DataAccess.Dental.TandenV6.ReceiptType receipt = null;
+			OPUS.DataAccess.Dental.TandenV6.ReceiptType receipt = null;
 			var oWS = new TandenServiceXmlWrapper_V6(UrlEndpoint, WSDefaultTimeout);
 
 			try
@@ -823,9 +823,9 @@ namespace RALLAVIK.DataAccess.Dental
 				oWS.RequireMtom = true;
 				oWS.ClientCertificates.Add(cert);
 
-				var attachment = new RALLAVIK.DataAccess.Dental.TandenV6.SendAttachmentRequest2Type();
+				var attachment = new OPUS.DataAccess.Dental.TandenV6.SendAttachmentRequest2Type();
 
-				var content = new RALLAVIK.DataAccess.Dental.TandenV6.base64Binary();
+				var content = new OPUS.DataAccess.Dental.TandenV6.base64Binary();
 				content.contentType = contentType;
 				content.Value = base64Content;
 
@@ -850,7 +850,7 @@ namespace RALLAVIK.DataAccess.Dental
 
 			catch (Exception exc)
 			{
-				throw GetRallavikException(exc);
+				throw GetOpusException(exc);
 			}
 
 			return receipt;

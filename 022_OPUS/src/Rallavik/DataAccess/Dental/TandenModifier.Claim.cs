@@ -1,11 +1,11 @@
 using System;
 using System.Data;
 using System.Data.SqlClient;
-using RALLAVIK.DataAccess.General;
+using OPUS.DataAccess.General;
 
-namespace RALLAVIK.DataAccess.Dental
+namespace OPUS.DataAccess.Dental
 {
-    public partial class TandenModifier : RALLAVIKModifier
+    public partial class TandenModifier : OPUSModifier
     {
         /// <summary>
         /// Saves the claim message rows and then their treatment lines from the same DataSet, on

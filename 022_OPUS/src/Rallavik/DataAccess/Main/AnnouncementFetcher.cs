@@ -5,19 +5,19 @@ using System.Data.SqlClient;
 using System.Text;
 using System.Linq;
 
-namespace RALLAVIK.DataAccess.Main
+namespace OPUS.DataAccess.Main
 {
     /// <summary>
     /// Reads, matches and applies registry notices. Each method sets the shared SelectString and
     /// parameter fields before calling GetData or ExecuteSQL, so these fields always belong to the
     /// last call.
     /// </summary>
-    public class AnnouncementFetcher : RALLAVIK.DataAccess.General.RALLAVIKFetcher
+    public class AnnouncementFetcher : OPUS.DataAccess.General.OPUSFetcher
     {
         /// <summary>
         /// Set by UpdateAutoAnnouncements and read by InsertPatient.
         /// </summary>
-        RALLAVIK.Main.AnnouncementRequest _announcementRequest;
+        OPUS.Main.AnnouncementRequest _announcementRequest;
         public AnnouncementFetcher()
         {
         }
@@ -285,7 +285,7 @@ namespace RALLAVIK.DataAccess.Main
             return true;
         }
 
-        public virtual bool UpdateAnnouncement(int AnnID, RALLAVIK.Data.Main.AnnouncementResult value, int EmpID, int UserID)
+        public virtual bool UpdateAnnouncement(int AnnID, OPUS.Data.Main.AnnouncementResult value, int EmpID, int UserID)
         {
             DataSetToUse = new DataSet();
             // Manual handling clears the processing employee and user and resets ProcessResult to
@@ -638,9 +638,9 @@ WHERE PatientClass <> 2
         /// With auto set, returns all automatic notices not yet processed, in ID order. Otherwise
         /// returns the single notice with the given ID.
         /// </summary>
-        internal RALLAVIK.Data.Main.dsAnnouncement GetAnnouncement(bool auto, int ID)
+        internal OPUS.Data.Main.dsAnnouncement GetAnnouncement(bool auto, int ID)
         {
-            RALLAVIK.Data.Main.dsAnnouncement ds = new RALLAVIK.Data.Main.dsAnnouncement();
+            OPUS.Data.Main.dsAnnouncement ds = new OPUS.Data.Main.dsAnnouncement();
             string sqlstring = "";
             System.Data.SqlClient.SqlCommand myCommand = new System.Data.SqlClient.SqlCommand();
             System.Data.SqlClient.SqlDataAdapter myDataAdapter = new System.Data.SqlClient.SqlDataAdapter();
@@ -671,9 +671,9 @@ WHERE PatientClass <> 2
             return ds;
         }
 
-        internal RALLAVIK.Data.Main.dsPatient GetPatient(int customer_ID)
+        internal OPUS.Data.Main.dsPatient GetPatient(int customer_ID)
         {
-            RALLAVIK.Data.Main.dsPatient ds = new RALLAVIK.Data.Main.dsPatient();
+            OPUS.Data.Main.dsPatient ds = new OPUS.Data.Main.dsPatient();
             string sqlstring = "";
             System.Data.SqlClient.SqlCommand myCommand = new System.Data.SqlClient.SqlCommand();
             System.Data.SqlClient.SqlDataAdapter myDataAdapter = new System.Data.SqlClient.SqlDataAdapter();
@@ -814,7 +814,7 @@ WHERE PatientClass <> 2
 
         }
 
-        internal void InsertAnnouncement(RALLAVIK.Data.Main.dsAnnouncement ds, int userId)
+        internal void InsertAnnouncement(OPUS.Data.Main.dsAnnouncement ds, int userId)
         {
             bool needToClose = false;
 
@@ -996,7 +996,7 @@ IF NOT EXISTS(SELECT *
                 Conn.Close();
         }
 
-        internal void InsertPatient(RALLAVIK.Data.Main.dsPatient ds)
+        internal void InsertPatient(OPUS.Data.Main.dsPatient ds)
         {
             string sqlstring;
 
@@ -1053,7 +1053,7 @@ IF NOT EXISTS(SELECT *
             sqlstring += "   SET @MunicipalityCode = (SELECT KommuneKode FROM Postadresseregister WHERE Postnr = @PostalCode)\n";
             sqlstring += "   insert into Address(Priority, Name, Address1, Address2, PostalCode, City, Actor_ID, MunicipalityCode) values(1, N'', @Address1, @Address2, @PostalCode, @City, @PatientID, @MunicipalityCode)\n";
 
-            if (_announcementRequest == RALLAVIK.Main.AnnouncementRequest.KI)
+            if (_announcementRequest == OPUS.Main.AnnouncementRequest.KI)
             {
                 // Still inside the address block, so a KI recall is added only when there is an
                 // address, the postal code is a configured area and the patient was born in one of
@@ -1173,7 +1173,7 @@ IF NOT EXISTS(SELECT *
                 Conn.Close();
         }
 
-        internal void InsertCustomerHistory(RALLAVIK.Data.Main.dsCustomerHistory ds)
+        internal void InsertCustomerHistory(OPUS.Data.Main.dsCustomerHistory ds)
         {
             string sqlstring;
 
@@ -1231,7 +1231,7 @@ IF NOT EXISTS(SELECT *
         /// Writes only ProcessDate and ProcessResult for changed rows, except that personal-number
         /// changes also get their Customer_ID.
         /// </summary>
-        private void UpdateAnnouncement(RALLAVIK.Data.Main.dsAnnouncement ds)
+        private void UpdateAnnouncement(OPUS.Data.Main.dsAnnouncement ds)
         {
             string sqlstring;
             bool needToClose = false;
@@ -1268,7 +1268,7 @@ IF NOT EXISTS(SELECT *
                 Conn.Close();
         }
 
-        internal void UpdatePatient(RALLAVIK.Data.Main.dsPatient ds, bool guardian)
+        internal void UpdatePatient(OPUS.Data.Main.dsPatient ds, bool guardian)
         {
             String sqlstring;
             bool needToClose = false;
@@ -1367,7 +1367,7 @@ IF NOT EXISTS(SELECT *
                 UpdateGuardian(ds);
         }
 
-        public void UpdateGuardian(RALLAVIK.Data.Main.dsPatient ds)
+        public void UpdateGuardian(OPUS.Data.Main.dsPatient ds)
         {
             string sqlstring;
             bool needToClose = false;
@@ -1491,23 +1491,23 @@ IF NOT EXISTS(SELECT *
         /// after the loop. New patients are inserted last, so they exist before UpdateCustomerID
         /// links their notices to them.
         /// </summary>
-        internal void UpdateAutoAnnouncements(RALLAVIK.Data.Main.dsAnnouncement ds, System.Windows.Forms.ProgressBar progressBar1, RALLAVIK.Main.AnnouncementRequest req, int EmpID, int UserID)
+        internal void UpdateAutoAnnouncements(OPUS.Data.Main.dsAnnouncement ds, System.Windows.Forms.ProgressBar progressBar1, OPUS.Main.AnnouncementRequest req, int EmpID, int UserID)
         {
             // InsertPatient reads this field to decide whether to add the KI recall block, so it
             // must be set before the insert at the end of this method.
             _announcementRequest = req;
 
-            RALLAVIK.Data.Main.dsPatient ds_temp = new RALLAVIK.Data.Main.dsPatient();
-            RALLAVIK.Data.Main.dsPatient patient = new RALLAVIK.Data.Main.dsPatient();
-            RALLAVIK.Data.Main.dsPatient.PatientRow row_temp;
-            RALLAVIK.Data.Main.dsPatient.PatientRow actPatRow = null;
+            OPUS.Data.Main.dsPatient ds_temp = new OPUS.Data.Main.dsPatient();
+            OPUS.Data.Main.dsPatient patient = new OPUS.Data.Main.dsPatient();
+            OPUS.Data.Main.dsPatient.PatientRow row_temp;
+            OPUS.Data.Main.dsPatient.PatientRow actPatRow = null;
 
             int lastCustomer_ID = 0;
             progressBar1.Maximum = ds.Announcement.Count;
             progressBar1.Value = 0;
 
             //loop through announcements.
-            foreach (RALLAVIK.Data.Main.dsAnnouncement.AnnouncementRow Announcementrow in ds.Announcement)
+            foreach (OPUS.Data.Main.dsAnnouncement.AnnouncementRow Announcementrow in ds.Announcement)
             {
                 // Math.Min keeps Value within Maximum, because setting a ProgressBar value above
                 // Maximum throws.
@@ -1534,22 +1534,22 @@ IF NOT EXISTS(SELECT *
                     // the loop then sends this row through UpdatePatient.
                     if (Announcementrow.Customer_ID != 0 && Announcementrow.Reason1 != 256)
                     {
-                        RALLAVIK.DataAccess.Main.AnnouncementModifier anhandla = new AnnouncementModifier();
+                        OPUS.DataAccess.Main.AnnouncementModifier anhandla = new AnnouncementModifier();
                         anhandla.LoginInfo = this.LoginInfo;
                         anhandla.SaveCustomerHistoryAnnouncement(Announcementrow.Customer_ID, UserID,  Announcementrow.AnnouncementID);
 
 
                         lastCustomer_ID = Announcementrow.Customer_ID;
                         patient = GetPatient(lastCustomer_ID);
-                        actPatRow = (RALLAVIK.Data.Main.dsPatient.PatientRow)patient.Patient.Rows[0];
+                        actPatRow = (OPUS.Data.Main.dsPatient.PatientRow)patient.Patient.Rows[0];
                     }
                     else if (Announcementrow.Customer_ID != 0 && Announcementrow.Reason1 == 256)
                     {
-                        RALLAVIK.DataAccess.Main.AnnouncementModifier anhandla = new AnnouncementModifier();
+                        OPUS.DataAccess.Main.AnnouncementModifier anhandla = new AnnouncementModifier();
                         anhandla.LoginInfo = this.LoginInfo;
                         anhandla.SaveCustomerHistoryAnnouncement(Announcementrow.Customer_ID, UserID, Announcementrow.AnnouncementID);
                         lastCustomer_ID = Announcementrow.Customer_ID;
-                        actPatRow = (RALLAVIK.Data.Main.dsPatient.PatientRow)GetPatient(lastCustomer_ID).Patient.Rows[0];
+                        actPatRow = (OPUS.Data.Main.dsPatient.PatientRow)GetPatient(lastCustomer_ID).Patient.Rows[0];
 
                     }
 
@@ -1582,7 +1582,7 @@ IF NOT EXISTS(SELECT *
                                 actPatRow.PersonalNo = Announcementrow.PersonalNo;
                             }
 
-                            actPatRow.Sex = RALLAVIK.General.Functions.SetSex(Announcementrow.PersonalNo);
+                            actPatRow.Sex = OPUS.General.Functions.SetSex(Announcementrow.PersonalNo);
                             if (actPatRow.IsCreationTypeNull()) actPatRow.CreationType = 3;
                             actPatRow.UpdateDate = DateTime.Now;
                             Announcementrow.ProcessDate = DateTime.Now;
@@ -1649,7 +1649,7 @@ IF NOT EXISTS(SELECT *
 
                             // Folder imports also put a dated death mark in front of the patient's
                             // existing notes.
-                            if (req == RALLAVIK.Main.AnnouncementRequest.ImportFromFolkeregister)
+                            if (req == OPUS.Main.AnnouncementRequest.ImportFromFolkeregister)
                             {
                                 this.SelectString = "UPDATE MainActor SET Notes = 'FRImport " + DateTime.Now.ToShortDateString() + " *** Oppdatert død *** '+ COALESCE(Notes,'') " +
                                                     "WHERE ActorID = '" + actPatRow.CustomerID.ToString() + "'";
@@ -1658,14 +1658,14 @@ IF NOT EXISTS(SELECT *
                             break;
 
                         case 16: //16-Ny i folkregisterinfo            
-                            row_temp = (RALLAVIK.Data.Main.dsPatient.PatientRow)ds_temp.Patient.NewRow();
+                            row_temp = (OPUS.Data.Main.dsPatient.PatientRow)ds_temp.Patient.NewRow();
                             row_temp.CustomerID = 0;
                             row_temp.BirthDate = Announcementrow.BirthDate;
                             // Only the last five characters are stored as PersonalNo; the date
                             // part is kept in BirthDate. For example "050312-12345" stores
                             // "12345".
                             row_temp.PersonalNo = Announcementrow.PersonalNo.Substring(Announcementrow.PersonalNo.Length - 5, 5);
-                            row_temp.Sex = RALLAVIK.General.Functions.SetSex(Announcementrow.PersonalNo);
+                            row_temp.Sex = OPUS.General.Functions.SetSex(Announcementrow.PersonalNo);
                             if (row_temp.IsCreationTypeNull()) row_temp.CreationType = 3;
                             row_temp.Address1 = Announcementrow.Address1;
                             if (!Announcementrow.IsAddress2Null())
@@ -1713,21 +1713,21 @@ IF NOT EXISTS(SELECT *
 
                             if (!Announcementrow.IsGuardianPersonalNoNull() && !string.IsNullOrWhiteSpace(Announcementrow.GuardianPersonalNo))
                             {
-                                row_temp.GuardianBirthDate = RALLAVIK.General.Functions.GetFDato(Announcementrow.GuardianPersonalNo);
-                                row_temp.GuardianPersonalNo = RALLAVIK.General.Functions.GetPersnr(Announcementrow.GuardianPersonalNo);
+                                row_temp.GuardianBirthDate = OPUS.General.Functions.GetFDato(Announcementrow.GuardianPersonalNo);
+                                row_temp.GuardianPersonalNo = OPUS.General.Functions.GetPersnr(Announcementrow.GuardianPersonalNo);
                             }
 
                             if (!Announcementrow.IsGuardian2PersonalNoNull() && !string.IsNullOrWhiteSpace(Announcementrow.Guardian2PersonalNo))
                             {
-                                row_temp.Guardian2BirthDate = RALLAVIK.General.Functions.GetFDato(Announcementrow.Guardian2PersonalNo);
-                                row_temp.Guardian2PersonalNo = RALLAVIK.General.Functions.GetPersnr(Announcementrow.Guardian2PersonalNo);
+                                row_temp.Guardian2BirthDate = OPUS.General.Functions.GetFDato(Announcementrow.Guardian2PersonalNo);
+                                row_temp.Guardian2PersonalNo = OPUS.General.Functions.GetPersnr(Announcementrow.Guardian2PersonalNo);
                             }
 
                             // Each request type picks the responsible employee differently.
                             // Brilato and KI look it up by postal code. Lordalia takes the first
                             // AnnouncementSetting row. In every case EmpID is used when no row is
                             // found.
-                            if (req == RALLAVIK.Main.AnnouncementRequest.Brilato)
+                            if (req == OPUS.Main.AnnouncementRequest.Brilato)
                             {
                                 this.SelectString = "SELECT ANS.NewChildsToEmployee_ID FROM AnnouncementSetting ANS INNER JOIN AnnouncementArea ON AnnouncementSettingID = AnnouncementSetting_ID WHERE Area = @Area";
                                 object respId = ExecuteSQLScalar(new SqlParameter("@Area", Announcementrow.PostalCode));
@@ -1740,7 +1740,7 @@ IF NOT EXISTS(SELECT *
                                     row_temp.RespEmployee_ID = EmpID;
                                 }
                             }
-                            if (req == RALLAVIK.Main.AnnouncementRequest.Lordalia)
+                            if (req == OPUS.Main.AnnouncementRequest.Lordalia)
                             {
                                 this.SelectString = "SELECT NewChildsToEmployee_ID FROM AnnouncementSetting ";
                                 object respId = ExecuteSQLScalar();
@@ -1753,7 +1753,7 @@ IF NOT EXISTS(SELECT *
                                     row_temp.RespEmployee_ID =  EmpID;
                                 }
                             }
-                            if (req == RALLAVIK.Main.AnnouncementRequest.ImportFromFolkeregister)
+                            if (req == OPUS.Main.AnnouncementRequest.ImportFromFolkeregister)
                             {   
                                 String annSettingWhereClause = "SELECT ANS.NewChildsToEmployee_ID FROM AnnouncementSetting ANS INNER JOIN AnnouncementArea ON AnnouncementSettingID = AnnouncementSetting_ID WHERE Area = @Area";
                                 row_temp.RespEmployee_ID = EmpID;
@@ -1829,7 +1829,7 @@ IF NOT EXISTS(SELECT *
 
                             // For KI, a missing area setting falls back to EmpID for the employee
                             // and to the notice's company for the business.
-                            if (req == RALLAVIK.Main.AnnouncementRequest.KI)
+                            if (req == OPUS.Main.AnnouncementRequest.KI)
                             {
                                 this.SelectString = "SELECT NewChildsToEmployee_ID FROM AnnouncementSetting INNER JOIN AnnouncementArea ON AnnouncementSettingID = AnnouncementSetting_ID WHERE Area = @Area";
                                 object respId = ExecuteSQLScalar(new SqlParameter("@Area", Announcementrow.PostalCode));
@@ -1866,14 +1866,14 @@ IF NOT EXISTS(SELECT *
                             actPatRow.City = Announcementrow.City;
                             // For Lordalia and folder imports, a move-out always deactivates the
                             // patient and records the notice date as RegMoved.
-                            if (req == RALLAVIK.Main.AnnouncementRequest.Lordalia || req == RALLAVIK.Main.AnnouncementRequest.ImportFromFolkeregister)
+                            if (req == OPUS.Main.AnnouncementRequest.Lordalia || req == OPUS.Main.AnnouncementRequest.ImportFromFolkeregister)
                             {
                                 actPatRow.Active = false;
                                 actPatRow.RegMoved = Announcementrow.AnnouncementDate;
                             }
                             
                             // Set as moved when there is an moveout announcement with empty address. This applies only to KI requests.
-                            if (req == RALLAVIK.Main.AnnouncementRequest.KI)
+                            if (req == OPUS.Main.AnnouncementRequest.KI)
                             {
                                 if(Announcementrow.Address1 == "" && Announcementrow.Address2 == "" && Announcementrow.PostalCode == "" && Announcementrow.City == "")
                                 {
@@ -1895,7 +1895,7 @@ IF NOT EXISTS(SELECT *
                             }
                             // Brilato also puts a dated "UTFLYTTAD" mark in front of the existing
                             // notes and sets HealthGroup to 'E'.
-                            if (req == RALLAVIK.Main.AnnouncementRequest.Brilato)
+                            if (req == OPUS.Main.AnnouncementRequest.Brilato)
                             {
                                 this.SelectString = "UPDATE MainActor SET Notes = 'UTFLYTTAD " + DateTime.Now.ToShortDateString() + " '+ COALESCE(Notes,'') " +
                                                     "WHERE ActorID = '" + actPatRow.CustomerID.ToString() + "'";
@@ -1945,7 +1945,7 @@ IF NOT EXISTS(SELECT *
                             // further down, when the patient has a guardian 1.
                             if (!string.IsNullOrWhiteSpace(Announcementrow.GuardianName) && !Announcementrow.GuardianName.Equals("Guardian1Removed"))
                             {
-                                RALLAVIK.Data.Main.dsPatient.GuardianRow newRow = patient.Guardian.NewGuardianRow();
+                                OPUS.Data.Main.dsPatient.GuardianRow newRow = patient.Guardian.NewGuardianRow();
                                 newRow.GuardianName = Announcementrow.GuardianName;
 
                                 string last;
@@ -1963,8 +1963,8 @@ IF NOT EXISTS(SELECT *
                                     newRow.GuardianCity = Announcementrow.GuardianCity;
                                 if (!Announcementrow.IsGuardianPersonalNoNull())
                                 {
-                                    newRow.GuardianBirthDate = RALLAVIK.General.Functions.GetFDato(Announcementrow.GuardianPersonalNo);
-                                    newRow.GuardianPersonalNo = RALLAVIK.General.Functions.GetPersnr(Announcementrow.GuardianPersonalNo);
+                                    newRow.GuardianBirthDate = OPUS.General.Functions.GetFDato(Announcementrow.GuardianPersonalNo);
+                                    newRow.GuardianPersonalNo = OPUS.General.Functions.GetPersnr(Announcementrow.GuardianPersonalNo);
                                 }
 
                                 newRow.PatientActorID = Announcementrow.Customer_ID;
@@ -2017,7 +2017,7 @@ IF NOT EXISTS(SELECT *
                             // For KI, the patient's addresses are replaced by one address copied
                             // from the first actor of type -12, with a fixed prefix added to
                             // Address1. Other request types only mark the notice as processed.
-                            if (req == RALLAVIK.Main.AnnouncementRequest.KI)
+                            if (req == OPUS.Main.AnnouncementRequest.KI)
                             {
                                 var protectedAddressSql = new StringBuilder();
                                 protectedAddressSql.Append("DECLARE @CustomerID INT \nSET @CustomerID = " + Announcementrow.Customer_ID.ToString() + " \n");
@@ -2116,7 +2116,7 @@ ELSE
                                 if (patient.Guardian.Rows.Count > 0)
                                     patient.Guardian.RemoveGuardianRow(patient.Guardian[0]);
 
-                                RALLAVIK.Data.Main.dsPatient.GuardianRow newRow = patient.Guardian.NewGuardianRow();
+                                OPUS.Data.Main.dsPatient.GuardianRow newRow = patient.Guardian.NewGuardianRow();
                                 newRow.GuardianName = Announcementrow.Guardian2Name;
 
                                 string last;
@@ -2126,8 +2126,8 @@ ELSE
                                 newRow.GuardianFirstName = first;
                                 if (!Announcementrow.IsGuardian2PersonalNoNull())
                                 {
-                                    newRow.GuardianBirthDate = RALLAVIK.General.Functions.GetFDato(Announcementrow.Guardian2PersonalNo);
-                                    newRow.GuardianPersonalNo = RALLAVIK.General.Functions.GetPersnr(Announcementrow.Guardian2PersonalNo);
+                                    newRow.GuardianBirthDate = OPUS.General.Functions.GetFDato(Announcementrow.Guardian2PersonalNo);
+                                    newRow.GuardianPersonalNo = OPUS.General.Functions.GetPersnr(Announcementrow.Guardian2PersonalNo);
                                 }
                                 newRow.PatientActorID = Announcementrow.Customer_ID;
                                 if (string.IsNullOrWhiteSpace(actPatRow.ForesattID2))
@@ -2190,7 +2190,7 @@ ELSE
             }
         }
 
-        private void ActivatePreviouslyClosedPatient(ref RALLAVIK.Data.Main.dsPatient.PatientRow patientRow)
+        private void ActivatePreviouslyClosedPatient(ref OPUS.Data.Main.dsPatient.PatientRow patientRow)
         {
             // Reopens the patient when at least one of RegQuitted, RegMoved or RegDeceased is
             // null, and then clears all three. A patient with all three dates set is left closed.
@@ -2203,7 +2203,7 @@ ELSE
             }
         }
 
-        private void NOCheckGuardian(RALLAVIK.Data.Main.dsPatient _dsPatient, RALLAVIK.Data.Main.dsPatient.PatientRow _patientRow, string p)
+        private void NOCheckGuardian(OPUS.Data.Main.dsPatient _dsPatient, OPUS.Data.Main.dsPatient.PatientRow _patientRow, string p)
         {
             // Does nothing when the name already matches guardian 1 or guardian 2, ignoring case
             // and surrounding spaces.
@@ -2212,7 +2212,7 @@ ELSE
             if (!_patientRow.IsForesattName2Null() && p.Trim().ToUpper() == _patientRow.ForesattName2.Trim().ToUpper())
                 return;
 
-            RALLAVIK.Data.Main.dsPatient.GuardianRow newRow = _dsPatient.Guardian.NewGuardianRow();
+            OPUS.Data.Main.dsPatient.GuardianRow newRow = _dsPatient.Guardian.NewGuardianRow();
             newRow.GuardianName = p;
             newRow.PatientActorID = _patientRow.CustomerID;
             // A null ForesattID1 gives GuardianActorID 0, which makes UpdateGuardian create a new
@@ -2232,13 +2232,13 @@ ELSE
 
         }
 
-        internal void UpdateCustomerID(RALLAVIK.Data.Main.dsPatient ds)
+        internal void UpdateCustomerID(OPUS.Data.Main.dsPatient ds)
         {
             int ID = 0;
             string temp = "";
             string PersonalNo = "";
 
-            foreach (RALLAVIK.Data.Main.dsPatient.PatientRow row in ds.Patient)
+            foreach (OPUS.Data.Main.dsPatient.PatientRow row in ds.Patient)
             {
                 try
                 {
@@ -2247,7 +2247,7 @@ ELSE
                     // when there are no rows.
                     temp = row.BirthDate.Year.ToString() + "-" + row.BirthDate.Month.ToString("00") + "-" + row.BirthDate.Day.ToString("00");
                     PersonalNo = row.PersonalNo;
-                    RALLAVIK.General.Functions.GetPersonalNo(row.BirthDate, PersonalNo);
+                    OPUS.General.Functions.GetPersonalNo(row.BirthDate, PersonalNo);
 
                     this.SelectString = "Select ActorID from MainActor where BirthDate = '" + temp + "' and PersonalNo = @PersonalNo";
                     ID = (int)(ExecuteSQLScalar(new SqlParameter("@PersonalNo", PersonalNo)) ?? 0);
@@ -2304,7 +2304,7 @@ ELSE
         /// </summary>
         public bool HasPRIVILIXErrors()
         {
-            return RALLAVIK.BusinessLogic.DA.DatabaseFactory.ExecuteScalarNoTrans("SELECT COUNT(*) FROM PRIVILIXServiceError; ", null) > 0;
+            return OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteScalarNoTrans("SELECT COUNT(*) FROM PRIVILIXServiceError; ", null) > 0;
         }
 
         public DataSet GetPRIVILIXErrors()

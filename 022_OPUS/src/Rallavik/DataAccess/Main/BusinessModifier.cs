@@ -1,14 +1,8 @@
-namespace RALLAVIK.DataAccess.Main
+namespace OPUS.DataAccess.Main
 {
     using System;
     using System.Data;
     using System.Data.SqlClient;
-    using RALLAVIK.DataAccess.EInvoice;
-    using RALLAVIK.Framework;
-    using RALLAVIK.Framework.Communication;
-    using RALLAVIK.Framework.Security;
-    using RALLAVIK.Framework.Utility;
-    using RALLAVIK.ObjectModel.Common;
 
     /// <summary>
     /// This class writes business records and related data: e-mail settings, logos, certificates,

@@ -1,14 +1,13 @@
-using RALLAVIK.BusinessLogic.ServiceAlfaErecept;
-using RALLAVIK.DataAccess.General;
-using RALLAVIK.Main.Entity;
+using OPUS.BusinessLogic.ServiceAlfaErecept;
+using OPUS.DataAccess.General;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 using System.Text;
 
-namespace RALLAVIK.DataAccess.Main
+namespace OPUS.DataAccess.Main
 {
-    public class ExternalServiceModifier : RALLAVIKModifier
+    public class ExternalServiceModifier : OPUSModifier
     {
         public ExternalServiceModifier() { }
 
@@ -720,7 +719,7 @@ END";
         /// <summary>
         /// Records an external prescription against a dental record.
         /// </summary>
-        public int InsertEPrescriptionNorway(RALLAVIK.BusinessLogic.Entities.Eprescription.Prescription item, int dentalRecordId)
+        public int InsertEPrescriptionNorway(OPUS.BusinessLogic.Entities.Eprescription.Prescription item, int dentalRecordId)
         {
             var insertString = new StringBuilder();
 

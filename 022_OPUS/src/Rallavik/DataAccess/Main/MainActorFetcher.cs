@@ -2,12 +2,12 @@ using System.Collections;
 using System.Data;
 using System.Data.SqlClient;
 using System.Data.Common;
-using RALLAVIK.BusinessLogic.Entities;
-using RALLAVIK.DataAccess.General;
-using RALLAVIK.BusinessLogic.Entities.MergePatients;
+using OPUS.BusinessLogic.Entities;
+using OPUS.DataAccess.General;
+using OPUS.BusinessLogic.Entities.MergePatients;
 
-namespace RALLAVIK.DataAccess.Main {
-   public class MainActorFetcher : RALLAVIKFetcher {
+namespace OPUS.DataAccess.Main {
+   public class MainActorFetcher : OPUSFetcher {
     
 	
 		// ************************** Constructors & Destructors ******************************** //

@@ -6,15 +6,15 @@ using System.Collections;
 using System.Collections.Generic;
 using System.Text;
 using System.Data.Common;
-using RALLAVIK.DataAccess.General;
-using RALLAVIK.Main;
+using OPUS.DataAccess.General;
+using OPUS.Main;
 
-namespace RALLAVIK.DataAccess.Main
+namespace OPUS.DataAccess.Main
 {
     /// <SUMMARY>
-    /// RALLAVIKFetcher for SMS.
+    /// OPUSFetcher for SMS.
     /// </SUMMARY>
-    public class SMSFetcher : RALLAVIKFetcher
+    public class SMSFetcher : OPUSFetcher
     {
         /// <SUMMARY>
         /// Constructor

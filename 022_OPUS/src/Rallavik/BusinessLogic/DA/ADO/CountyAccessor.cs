@@ -5,7 +5,7 @@ using System.Text;
 using System.Data.SqlClient;
 using System.Data;
 
-namespace RALLAVIK.BusinessLogic.DA.ADO
+namespace OPUS.BusinessLogic.DA.ADO
 {
     /// <summary>
     /// ADO.NET queries for county-funded treatment invoicing, their notes and the per-business

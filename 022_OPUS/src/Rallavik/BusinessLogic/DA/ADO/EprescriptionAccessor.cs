@@ -5,7 +5,7 @@ using System.Text;
 using System.Data.SqlClient;
 using System.Data;
 
-namespace RALLAVIK.BusinessLogic.DA.ADO
+namespace OPUS.BusinessLogic.DA.ADO
 {
     /// <summary>
     /// ADO.NET lookups linking dental journal records to electronic prescription records.

@@ -1,12 +1,12 @@
-using RALLAVIK.BusinessLogic.Entities;
-using RALLAVIK.DataAccess.Dental;
+using OPUS.BusinessLogic.Entities;
+using OPUS.DataAccess.Dental;
 using Newtonsoft.Json;
 using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 
-namespace RALLAVIK.BusinessLogic.DA.ADO
+namespace OPUS.BusinessLogic.DA.ADO
 {
     /// <summary>
     /// Reads HPR web-service settings from the RegExternalService row and its linked certificate

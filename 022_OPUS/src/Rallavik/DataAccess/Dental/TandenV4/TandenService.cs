@@ -1,4 +1,4 @@
-namespace RALLAVIK.DataAccess.Dental.TandenV4 {
+namespace OPUS.DataAccess.Dental.TandenV4 {
     using System.Diagnostics;
     using System.Xml.Serialization;
     using System;
@@ -6,7 +6,7 @@ namespace RALLAVIK.DataAccess.Dental.TandenV4 {
     using System.ComponentModel;
     using System.Web.Services;
     using Microsoft.Web.Services3;
-    using RALLAVIK.BusinessLogic.Helpers;
+    using OPUS.BusinessLogic.Helpers;
     
     
     /// <remarks/>
@@ -61,13 +61,13 @@ namespace RALLAVIK.DataAccess.Dental.TandenV4 {
         /// <remarks/>
         public TandenService() {
             this.Url = "https://ws.forsakringskassan.se/ws";
-            RALLAVIK.BusinessLogic.Helpers.DotNetVersionHelper.SetSSLProtocolVersion();
+            OPUS.BusinessLogic.Helpers.DotNetVersionHelper.SetSSLProtocolVersion();
         }
 
         public TandenService(string url, int timeout) : base() {
             this.Url = url;
             this.Timeout = timeout;
-            RALLAVIK.BusinessLogic.Helpers.DotNetVersionHelper.SetSSLProtocolVersion();
+            OPUS.BusinessLogic.Helpers.DotNetVersionHelper.SetSSLProtocolVersion();
         }
             
         

@@ -1,6 +1,6 @@
 using System.Xml.Serialization;
 
-namespace RALLAVIK.DataAccess.Dental.TandenV5 {
+namespace OPUS.DataAccess.Dental.TandenV5 {
 
 /// <remarks/>
 [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
@@ -416,18 +416,18 @@ public class ReverseClaimResponse2Type : AsyncResponseContentType {
         }
     }
     
-    public static explicit operator RALLAVIK.DataAccess.Dental.TandenV6.ReverseClaimResponse2Type(ReverseClaimResponse2Type msg) {
-        RALLAVIK.DataAccess.Dental.TandenV6.ReverseClaimResponse2Type obj = new RALLAVIK.DataAccess.Dental.TandenV6.ReverseClaimResponse2Type
+    public static explicit operator OPUS.DataAccess.Dental.TandenV6.ReverseClaimResponse2Type(ReverseClaimResponse2Type msg) {
+        OPUS.DataAccess.Dental.TandenV6.ReverseClaimResponse2Type obj = new OPUS.DataAccess.Dental.TandenV6.ReverseClaimResponse2Type
         {
-            requestid = msg.requestid, status = (RALLAVIK.DataAccess.Dental.TandenV6.ReverseClaimStatusType)msg.status, correctioncaseid = msg.correctioncaseid
+            requestid = msg.requestid, status = (OPUS.DataAccess.Dental.TandenV6.ReverseClaimStatusType)msg.status, correctioncaseid = msg.correctioncaseid
         };
 
         if (msg.commentary != null)
         {
-            obj.commentary = new RALLAVIK.DataAccess.Dental.TandenV6.CommentaryType[msg.commentary.Length];
+            obj.commentary = new OPUS.DataAccess.Dental.TandenV6.CommentaryType[msg.commentary.Length];
             for (var i = 0; i < msg.commentary.Length; i++)
             {
-                obj.commentary[i] = new RALLAVIK.DataAccess.Dental.TandenV6.CommentaryType
+                obj.commentary[i] = new OPUS.DataAccess.Dental.TandenV6.CommentaryType
                 {
                     code = msg.commentary[i].code, commentary = msg.commentary[i].commentary, id = msg.commentary[i].id
                 };
@@ -471,11 +471,11 @@ public class ReverseClaimResponseType : AsyncResponseContentType {
         }
     }
         
-    public static explicit operator RALLAVIK.DataAccess.Dental.TandenV6.ReverseClaimResponseType(ReverseClaimResponseType msg)
+    public static explicit operator OPUS.DataAccess.Dental.TandenV6.ReverseClaimResponseType(ReverseClaimResponseType msg)
     {
-	    return new RALLAVIK.DataAccess.Dental.TandenV6.ReverseClaimResponseType
+	    return new OPUS.DataAccess.Dental.TandenV6.ReverseClaimResponseType
 	    {
-		    requestid = msg.requestid, status = (RALLAVIK.DataAccess.Dental.TandenV6.ReverseClaimStatusType)msg.status, correctioncaseid = msg.correctioncaseid
+		    requestid = msg.requestid, status = (OPUS.DataAccess.Dental.TandenV6.ReverseClaimStatusType)msg.status, correctioncaseid = msg.correctioncaseid
 	    };
     }
 
@@ -502,14 +502,14 @@ public class ErrorMessageType : AsyncResponseContentType {
         }
     }
     
-    public static explicit operator RALLAVIK.DataAccess.Dental.TandenV6.ErrorMessageType(ErrorMessageType msg) {
-        RALLAVIK.DataAccess.Dental.TandenV6.ErrorMessageType result = new RALLAVIK.DataAccess.Dental.TandenV6.ErrorMessageType();
+    public static explicit operator OPUS.DataAccess.Dental.TandenV6.ErrorMessageType(ErrorMessageType msg) {
+        OPUS.DataAccess.Dental.TandenV6.ErrorMessageType result = new OPUS.DataAccess.Dental.TandenV6.ErrorMessageType();
         result.requestid = msg.requestid;
         if (msg.error != null) {
-            RALLAVIK.DataAccess.Dental.TandenV6.ErrorType[] newErrors = new RALLAVIK.DataAccess.Dental.TandenV6.ErrorType[msg.error.Length];
+            OPUS.DataAccess.Dental.TandenV6.ErrorType[] newErrors = new OPUS.DataAccess.Dental.TandenV6.ErrorType[msg.error.Length];
             result.error = newErrors;
             for (int i = 0; i < msg.error.Length; i++) {
-                result.error[i] = new RALLAVIK.DataAccess.Dental.TandenV6.ErrorType
+                result.error[i] = new OPUS.DataAccess.Dental.TandenV6.ErrorType
                 {
                     errorcode = msg.error[i].errorcode,
                     errordetails = msg.error[i].errordetails,
@@ -594,10 +594,10 @@ public class PaymentSpecificationResponse2Type : AsyncResponseContentType {
         }
     }
     
-    public static explicit operator RALLAVIK.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2Type(PaymentSpecificationResponse2Type msg)
+    public static explicit operator OPUS.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2Type(PaymentSpecificationResponse2Type msg)
     {
-	    RALLAVIK.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2Type result = new RALLAVIK.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2Type();
-	    RALLAVIK.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2TypeReimbursedclaim[] newClaims = msg.reimbursedclaim == null ? null : new RALLAVIK.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2TypeReimbursedclaim[msg.reimbursedclaim.Length];
+	    OPUS.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2Type result = new OPUS.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2Type();
+	    OPUS.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2TypeReimbursedclaim[] newClaims = msg.reimbursedclaim == null ? null : new OPUS.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2TypeReimbursedclaim[msg.reimbursedclaim.Length];
 	    result.clinicid = msg.clinicid;
 	    result.issuedate = msg.issuedate;
 	    result.paymentid = msg.paymentid;
@@ -606,7 +606,7 @@ public class PaymentSpecificationResponse2Type : AsyncResponseContentType {
 	    result.reimbursedclaim = newClaims;
 	    
 	    for (int i = 0; msg.reimbursedclaim != null && i < msg.reimbursedclaim.Length; i++) {
-		    result.reimbursedclaim[i] = new RALLAVIK.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2TypeReimbursedclaim()
+		    result.reimbursedclaim[i] = new OPUS.DataAccess.Dental.TandenV6.PaymentSpecificationResponse2TypeReimbursedclaim()
 		    {
 			    claimamount = msg.reimbursedclaim[i].claimamount,
 			    claimid = msg.reimbursedclaim[i].claimid
@@ -778,23 +778,23 @@ public class SubscriptionDentalCareNotificationResponse4Type : AsyncResponseCont
         }
     }
         
-    public static explicit operator RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationResponse4Type(SubscriptionDentalCareNotificationResponse4Type msg)
+    public static explicit operator OPUS.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationResponse4Type(SubscriptionDentalCareNotificationResponse4Type msg)
     {
-	    RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationResponse4Type result = new RALLAVIK.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationResponse4Type
+	    OPUS.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationResponse4Type result = new OPUS.DataAccess.Dental.TandenV6.SubscriptionDentalCareNotificationResponse4Type
 	    {
 		    requestid = msg.requestid,
 		    contractid = msg.contractid,
 		    totalreimbursementamount = msg.totalreimbursementamount,
 		    rfrid = msg.rfrid,
-		    rfrstatus = (RALLAVIK.DataAccess.Dental.TandenV6.RfrStatus)msg.rfrstatus,
+		    rfrstatus = (OPUS.DataAccess.Dental.TandenV6.RfrStatus)msg.rfrstatus,
 		    rfrstatusSpecified = msg.rfrstatusSpecified
 	    };
 
 	    if (msg.commentary != null)
 	    {
-		    result.commentary = new RALLAVIK.DataAccess.Dental.TandenV6.CommentaryType[msg.commentary.Length];
+		    result.commentary = new OPUS.DataAccess.Dental.TandenV6.CommentaryType[msg.commentary.Length];
 		    for (var i = 0; i < msg.commentary.Length;i++)
-			    result.commentary[i] = new RALLAVIK.DataAccess.Dental.TandenV6.CommentaryType
+			    result.commentary[i] = new OPUS.DataAccess.Dental.TandenV6.CommentaryType
 			    {
 				    code = msg.commentary[i].code,
 				    commentary = msg.commentary[i].commentary,

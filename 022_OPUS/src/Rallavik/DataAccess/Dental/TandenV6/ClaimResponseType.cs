@@ -1,6 +1,6 @@
 using System;
 
-namespace RALLAVIK.DataAccess.Dental.TandenV6 {
+namespace OPUS.DataAccess.Dental.TandenV6 {
     
     
     /// <remarks/>
@@ -51,15 +51,15 @@ namespace RALLAVIK.DataAccess.Dental.TandenV6 {
         }
         
         /// <remarks/>
-        public static explicit operator RALLAVIK.DataAccess.Dental.TandenV7.ClaimResponseType(ClaimResponseType msg) {
-            RALLAVIK.DataAccess.Dental.TandenV7.ClaimResponseType result = new RALLAVIK.DataAccess.Dental.TandenV7.ClaimResponseType();
+        public static explicit operator OPUS.DataAccess.Dental.TandenV7.ClaimResponseType(ClaimResponseType msg) {
+            OPUS.DataAccess.Dental.TandenV7.ClaimResponseType result = new OPUS.DataAccess.Dental.TandenV7.ClaimResponseType();
             result.claimamount = msg.claimamount;
             result.claimid = msg.claimid;
             result.requestid = msg.requestid;
             if (msg.failedreimbursement != null) {
-                result.failedreimbursement = new RALLAVIK.DataAccess.Dental.TandenV7.ReimbursementType[msg.failedreimbursement.Length];
+                result.failedreimbursement = new OPUS.DataAccess.Dental.TandenV7.ReimbursementType[msg.failedreimbursement.Length];
                 for (int i = 0; i < msg.failedreimbursement.Length; i++) {
-                    RALLAVIK.DataAccess.Dental.TandenV7.ReimbursementType reimbursement = new RALLAVIK.DataAccess.Dental.TandenV7.ReimbursementType();
+                    OPUS.DataAccess.Dental.TandenV7.ReimbursementType reimbursement = new OPUS.DataAccess.Dental.TandenV7.ReimbursementType();
                     reimbursement.itemid = msg.failedreimbursement[i].itemid;
                     reimbursement.reimbursementcomment = msg.failedreimbursement[i].reimbursementcomment;
                     result.failedreimbursement[i] = reimbursement;

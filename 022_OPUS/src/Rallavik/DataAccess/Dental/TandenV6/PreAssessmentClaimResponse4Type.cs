@@ -1,6 +1,6 @@
 using System;
 
-namespace RALLAVIK.DataAccess.Dental.TandenV6 {
+namespace OPUS.DataAccess.Dental.TandenV6 {
     
     
     /// <remarks/>
@@ -77,17 +77,17 @@ namespace RALLAVIK.DataAccess.Dental.TandenV6 {
         }
         
         /// <remarks/>
-        public static explicit operator RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type(PreAssessmentClaimResponse4Type msg) {
-            RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type result = new RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type();
+        public static explicit operator OPUS.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type(PreAssessmentClaimResponse4Type msg) {
+            OPUS.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type result = new OPUS.DataAccess.Dental.TandenV7.PreAssessmentClaimResponse4Type();
             result.requestid = msg.requestid;
             result.claimid = msg.claimid;
-            result.claimstatus = (RALLAVIK.DataAccess.Dental.TandenV7.ClaimStatusType)msg.claimstatus;
+            result.claimstatus = (OPUS.DataAccess.Dental.TandenV7.ClaimStatusType)msg.claimstatus;
             result.obsoleteclaimid = msg.obsoleteclaimid;
             if (msg.itemresult != null) {
-                result.itemresult = new RALLAVIK.DataAccess.Dental.TandenV7.PAClaimItemResultType[msg.itemresult.Length];
+                result.itemresult = new OPUS.DataAccess.Dental.TandenV7.PAClaimItemResultType[msg.itemresult.Length];
                 for (int i = 0; i < msg.itemresult.Length; i++) {
-                    RALLAVIK.DataAccess.Dental.TandenV7.PAClaimItemResultType item = new RALLAVIK.DataAccess.Dental.TandenV7.PAClaimItemResultType();
-                    item.status = (RALLAVIK.DataAccess.Dental.TandenV7.PAClaimItemStatusType)msg.itemresult[i].status;
+                    OPUS.DataAccess.Dental.TandenV7.PAClaimItemResultType item = new OPUS.DataAccess.Dental.TandenV7.PAClaimItemResultType();
+                    item.status = (OPUS.DataAccess.Dental.TandenV7.PAClaimItemStatusType)msg.itemresult[i].status;
                     item.reimbursementcomment = msg.itemresult[i].reimbursementcomment;
                     item.diagnosis = msg.itemresult[i].diagnosis;
                     item.treatment = msg.itemresult[i].treatment;
@@ -98,9 +98,9 @@ namespace RALLAVIK.DataAccess.Dental.TandenV6 {
                 }
             }
             if (msg.commentary != null) {
-                result.commentary = new RALLAVIK.DataAccess.Dental.TandenV7.CommentaryType[msg.commentary.Length];
+                result.commentary = new OPUS.DataAccess.Dental.TandenV7.CommentaryType[msg.commentary.Length];
                 for (int i = 0; i < msg.commentary.Length; i++) {
-                    RALLAVIK.DataAccess.Dental.TandenV7.CommentaryType comment = new RALLAVIK.DataAccess.Dental.TandenV7.CommentaryType();
+                    OPUS.DataAccess.Dental.TandenV7.CommentaryType comment = new OPUS.DataAccess.Dental.TandenV7.CommentaryType();
                     comment.code = msg.commentary[i].code;
                     comment.commentary = msg.commentary[i].commentary;
                     comment.id = msg.commentary[i].id;

@@ -1,6 +1,6 @@
 using System;
 
-namespace RALLAVIK.DataAccess.Dental.TandenV6 {
+namespace OPUS.DataAccess.Dental.TandenV6 {
     
     
     /// <remarks/>
@@ -103,19 +103,19 @@ namespace RALLAVIK.DataAccess.Dental.TandenV6 {
         }
         
         /// <remarks/>
-        public static explicit operator RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentSTBResponse3Type(PreAssessmentSTBResponse3Type msg) {
-            RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentSTBResponse3Type result = new RALLAVIK.DataAccess.Dental.TandenV7.PreAssessmentSTBResponse3Type();
+        public static explicit operator OPUS.DataAccess.Dental.TandenV7.PreAssessmentSTBResponse3Type(PreAssessmentSTBResponse3Type msg) {
+            OPUS.DataAccess.Dental.TandenV7.PreAssessmentSTBResponse3Type result = new OPUS.DataAccess.Dental.TandenV7.PreAssessmentSTBResponse3Type();
             result.requestid = msg.requestid;
             result.pastbid = msg.pastbid;
-            result.pastbstatus = (RALLAVIK.DataAccess.Dental.TandenV7.PASTBStatusType)msg.pastbstatus;
+            result.pastbstatus = (OPUS.DataAccess.Dental.TandenV7.PASTBStatusType)msg.pastbstatus;
             result.validfrom = msg.validfrom;
             result.validfromSpecified = msg.validfromSpecified;
             result.validto = msg.validto;
             result.validtoSpecified = msg.validtoSpecified;
             if (msg.commentary != null) {
-                result.commentary = new RALLAVIK.DataAccess.Dental.TandenV7.CommentaryType[msg.commentary.Length];
+                result.commentary = new OPUS.DataAccess.Dental.TandenV7.CommentaryType[msg.commentary.Length];
                 for (int i = 0; i < msg.commentary.Length; i++) {
-                    RALLAVIK.DataAccess.Dental.TandenV7.CommentaryType comment = new RALLAVIK.DataAccess.Dental.TandenV7.CommentaryType();
+                    OPUS.DataAccess.Dental.TandenV7.CommentaryType comment = new OPUS.DataAccess.Dental.TandenV7.CommentaryType();
                     comment.code = msg.commentary[i].code;
                     comment.commentary = msg.commentary[i].commentary;
                     comment.id = msg.commentary[i].id;

@@ -1,5 +1,5 @@
 using System;
-namespace RALLAVIK.DataAccess.Dental.TandenV6 {
+namespace OPUS.DataAccess.Dental.TandenV6 {
     
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]

@@ -1,6 +1,6 @@
 using System;
 
-namespace RALLAVIK.DataAccess.Dental.TandenV6 {
+namespace OPUS.DataAccess.Dental.TandenV6 {
     
     
     /// <remarks/>
@@ -90,27 +90,27 @@ namespace RALLAVIK.DataAccess.Dental.TandenV6 {
         }
         
         /// <remarks/>
-        public static explicit operator RALLAVIK.DataAccess.Dental.TandenV7.SubmitClaimResponse3Type(SubmitClaimResponse3Type msg) {
-            RALLAVIK.DataAccess.Dental.TandenV7.SubmitClaimResponse3Type result = new RALLAVIK.DataAccess.Dental.TandenV7.SubmitClaimResponse3Type();
+        public static explicit operator OPUS.DataAccess.Dental.TandenV7.SubmitClaimResponse3Type(SubmitClaimResponse3Type msg) {
+            OPUS.DataAccess.Dental.TandenV7.SubmitClaimResponse3Type result = new OPUS.DataAccess.Dental.TandenV7.SubmitClaimResponse3Type();
             result.requestid = msg.requestid;
             result.claimid = msg.claimid;
-            result.claimstatus = (RALLAVIK.DataAccess.Dental.TandenV7.ClaimStatusType)msg.claimstatus;
+            result.claimstatus = (OPUS.DataAccess.Dental.TandenV7.ClaimStatusType)msg.claimstatus;
             result.claimamount = msg.claimamount;
             result.claimamountSpecified = msg.claimamountSpecified;
             if (msg.itemresult != null) {
-                result.itemresult = new RALLAVIK.DataAccess.Dental.TandenV7.ClaimItemResultType[msg.itemresult.Length];
+                result.itemresult = new OPUS.DataAccess.Dental.TandenV7.ClaimItemResultType[msg.itemresult.Length];
                 for (int i = 0; i < msg.itemresult.Length; i++) {
-                    RALLAVIK.DataAccess.Dental.TandenV7.ClaimItemResultType item = new RALLAVIK.DataAccess.Dental.TandenV7.ClaimItemResultType();
+                    OPUS.DataAccess.Dental.TandenV7.ClaimItemResultType item = new OPUS.DataAccess.Dental.TandenV7.ClaimItemResultType();
                     item.itemid = msg.itemresult[i].itemid;
                     item.reimbursementcomment = msg.itemresult[i].reimbursementcomment;
-                    item.status = (RALLAVIK.DataAccess.Dental.TandenV7.ClaimItemStatusType)msg.itemresult[i].status;
+                    item.status = (OPUS.DataAccess.Dental.TandenV7.ClaimItemStatusType)msg.itemresult[i].status;
                     result.itemresult[i] = item;
                 }
             }
             if (msg.commentary != null) {
-                result.commentary = new RALLAVIK.DataAccess.Dental.TandenV7.CommentaryType[msg.commentary.Length];
+                result.commentary = new OPUS.DataAccess.Dental.TandenV7.CommentaryType[msg.commentary.Length];
                 for (int i = 0; i < msg.commentary.Length; i++) {
-                    RALLAVIK.DataAccess.Dental.TandenV7.CommentaryType comment = new RALLAVIK.DataAccess.Dental.TandenV7.CommentaryType();
+                    OPUS.DataAccess.Dental.TandenV7.CommentaryType comment = new OPUS.DataAccess.Dental.TandenV7.CommentaryType();
                     comment.code = msg.commentary[i].code;
                     comment.commentary = msg.commentary[i].commentary;
                     comment.id = msg.commentary[i].id;

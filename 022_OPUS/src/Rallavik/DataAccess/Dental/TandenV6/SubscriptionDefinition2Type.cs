@@ -1,5 +1,5 @@
 using System;
-namespace RALLAVIK.DataAccess.Dental.TandenV6 {
+namespace OPUS.DataAccess.Dental.TandenV6 {
     
         
     /// <remarks/>

@@ -1,6 +1,6 @@
 using System;
 
-namespace RALLAVIK.DataAccess.Dental.TandenV6 {
+namespace OPUS.DataAccess.Dental.TandenV6 {
     
     
     /// <remarks/>

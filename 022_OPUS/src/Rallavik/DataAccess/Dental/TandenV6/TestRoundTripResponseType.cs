@@ -1,6 +1,6 @@
 using System;
 
-namespace RALLAVIK.DataAccess.Dental.TandenV6 {
+namespace OPUS.DataAccess.Dental.TandenV6 {
     
     
     /// <remarks/>
@@ -12,8 +12,8 @@ namespace RALLAVIK.DataAccess.Dental.TandenV6 {
     public class TestRoundTripResponseType : AsyncResponseContentType {
         
         /// <remarks/>
-        public static explicit operator RALLAVIK.DataAccess.Dental.TandenV7.TestRoundTripResponseType(TestRoundTripResponseType msg) {
-            RALLAVIK.DataAccess.Dental.TandenV7.TestRoundTripResponseType result = new RALLAVIK.DataAccess.Dental.TandenV7.TestRoundTripResponseType();
+        public static explicit operator OPUS.DataAccess.Dental.TandenV7.TestRoundTripResponseType(TestRoundTripResponseType msg) {
+            OPUS.DataAccess.Dental.TandenV7.TestRoundTripResponseType result = new OPUS.DataAccess.Dental.TandenV7.TestRoundTripResponseType();
             result.requestid = msg.requestid;
             return result;
         }

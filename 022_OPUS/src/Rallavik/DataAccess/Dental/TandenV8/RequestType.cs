@@ -1,6 +1,6 @@
 using System.Xml.Serialization;
 
-namespace RALLAVIK.DataAccess.Dental.TandenV8 {
+namespace OPUS.DataAccess.Dental.TandenV8 {
 
 /// <remarks/>
 [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.8.3928.0")]

@@ -2,10 +2,10 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
-using RALLAVIK.BusinessLogic.Entities.Sjukra;
-using RALLAVIK.BusinessLogic.Migrated.RALLAVIK.General;
+using OPUS.BusinessLogic.Entities.Sjukra;
+using OPUS.BusinessLogic.Migrated.OPUS.General;
 
-namespace RALLAVIK.BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Sjukra
+namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra
 {
     /// <summary>
     /// Reads journal lines for public insurance claims and writes the approved compensation,

@@ -1,21 +1,20 @@
 using System;
 using System.Collections.Generic;
-using RALLAVIK.BusinessLogic.Entities;
-using RALLAVIK.BusinessLogic.Entities.Sjukra;
-using RALLAVIK.BusinessLogic.Sjukra;
-using RALLAVIK.BusinessLogic.Helpers;
+using OPUS.BusinessLogic.Entities;
+using OPUS.BusinessLogic.Entities.Sjukra;
+using OPUS.BusinessLogic.Sjukra;
+using OPUS.BusinessLogic.Helpers;
 using System.ServiceModel;
 using System.ServiceModel.Channels;
-using RALLAVIK.Main;
+using OPUS.Main;
 using System.Data;
-using RALLAVIK.DataAccess.Main;
-using RALLAVIK.Main.Setting;
-using RALLAVIK.DataAccess.Main.ExternalService;
-using Tlk = RALLAVIK.BusinessLogic.Sjukra;
+using OPUS.DataAccess.Main;
+using OPUS.DataAccess.Main.ExternalService;
+using Tlk = OPUS.BusinessLogic.Sjukra;
 using System.Windows;
-using RALLAVIK.BusinessLogic.Migrated.RALLAVIK.General;
+using OPUS.BusinessLogic.Migrated.OPUS.General;
 
-namespace RALLAVIK.BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Sjukra {
+namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra {
     public class SjukraService : IDisposable {
         #region Constructors
         /// <summary>

@@ -1,16 +1,12 @@
 using System;
 using System.Data;
-using RALLAVIK.BusinessLogic.Tools;
-using RALLAVIK.Main;
-using RALLAVIK.BusinessLogic.Constants;
-using RALLAVIK.DataAccess.Licence;
-using RALLAVIK.BusinessLogic;
-using RALLAVIK.Main.Setting;
-using RALLAVIK.BusinessLogic.Adapters;
-using RALLAVIK.BusinessLogic.Entities;
-using RALLAVIK.BusinessLogic.Entities.Sjukra;
-using RALLAVIK.BusinessLogic.Migrated.RALLAVIK.General;
-namespace RALLAVIK.BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Sjukra {
+using OPUS.Main;
+using OPUS.BusinessLogic;
+using OPUS.BusinessLogic.Adapters;
+using OPUS.BusinessLogic.Entities;
+using OPUS.BusinessLogic.Entities.Sjukra;
+using OPUS.BusinessLogic.Migrated.OPUS.General;
+namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra {
     /// <summary>
     /// Builds SjukraTreatment objects from treatment data rows; every column read here must exist
     /// in the row or the indexer throws.

@@ -3,23 +3,21 @@ using System.Xml;
 using System.Net;
 using System.Web.Services.Protocols;
 using System.Xml.XPath;
-using RALLAVIK.DataAccess.Dental.TandenV2;
-using RALLAVIK.DataAccess.Dental.TandenV3;
-using RALLAVIK.DataAccess.Dental.TandenV4;
-using RALLAVIK.DataAccess.Dental.TandenV5;
-using RALLAVIK.DataAccess.Dental.TandenV6;
-using RALLAVIK.DataAccess.Dental.TandenV7;
-using RALLAVIK.DataAccess.Dental.TandenV8;
-using RALLAVIK.DataAccess.Dental.TandenV9;
-using RALLAVIK.DataAccess.Dental.TandenV10;
+using OPUS.DataAccess.Dental.TandenV2;
+using OPUS.DataAccess.Dental.TandenV3;
+using OPUS.DataAccess.Dental.TandenV4;
+using OPUS.DataAccess.Dental.TandenV5;
+using OPUS.DataAccess.Dental.TandenV6;
+using OPUS.DataAccess.Dental.TandenV7;
+using OPUS.DataAccess.Dental.TandenV8;
 
 
-namespace RALLAVIK.BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Tanden {
+namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Tanden {
     /// <summary>
     /// Overrides an existing class by subclassing
     /// It wraps a class that stores the last sent XML from that custom class
     /// </summary>
-    public class TandenServiceXmlWrapper_V7 : global::RALLAVIK.DataAccess.Dental.TandenV7.TandenService {
+    public class TandenServiceXmlWrapper_V7 : global::OPUS.DataAccess.Dental.TandenV7.TandenService {
         public TandenServiceXmlWrapper_V7(string url, int timeout)
             : base(url, timeout) {
         }
@@ -74,7 +72,7 @@ namespace RALLAVIK.BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Tanden {
     /// <summary>
     /// The same XML-capturing wrapper as V7, over the V8 service.
     /// </summary>
-    public class TandenServiceXmlWrapper_V8 : global::RALLAVIK.DataAccess.Dental.TandenV8.TandenService {
+    public class TandenServiceXmlWrapper_V8 : global::OPUS.DataAccess.Dental.TandenV8.TandenService {
         public TandenServiceXmlWrapper_V8(string url, int timeout)
             : base(url, timeout) {
         }
@@ -120,7 +118,7 @@ namespace RALLAVIK.BusinessLogic.Migrated.RALLAVIK.DataAccess.Dental.Tanden {
     /// <summary>
     /// The same XML-capturing wrapper as V7, over the V3 service.
     /// </summary>
-    public class TandenServiceXmlWrapper_V3 : global::RALLAVIK.DataAccess.Dental.TandenV3.TandenService {
+    public class TandenServiceXmlWrapper_V3 : global::OPUS.DataAccess.Dental.TandenV3.TandenService {
         public TandenServiceXmlWrapper_V3(string url, int timeout)
             : base(url, timeout) {
         }
