@@ -5,7 +5,7 @@ using Rallavik.SFM.Helpers;
 using Rallavik.SFM.Models;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
-using RALLAVIK.BusinessLogic.Entities.SFM;
+using OPUS.BusinessLogic.Entities.SFM;
 
 namespace Rallavik.SFM
 {
@@ -198,13 +198,13 @@ namespace Rallavik.SFM
             return _sfmHandler.HandleAPICallGet(_sfmUrl, "/Task?patientTicket=" + Uri.EscapeDataString(patientTicket), _token, _pointOfCare);
         }
 
-        public Response CreatePatient(RallavikPatient patient)
+        public Response CreatePatient(OpusPatient patient)
         {
             object payload = ApiHelper.PayloadPatient(patient);
             return _sfmHandler.HandleAPICallPost(_sfmUrl, "/Patient", payload, _token, _pointOfCare);
         }
 
-        public Response UpdatePatient(RallavikPatient patient)
+        public Response UpdatePatient(OpusPatient patient)
         {
             object payload = ApiHelper.PayloadPatient(patient);
             // The resource Id goes straight into the path without escaping, so it must already be
@@ -212,13 +212,13 @@ namespace Rallavik.SFM
             return _sfmHandler.HandleAPICallPut(_sfmUrl, "/Patient/" + patient.Id, payload, _token, _pointOfCare);
         }
 
-        public Response CreatePractitioner(RallavikPractitioner practitioner)
+        public Response CreatePractitioner(OpusPractitioner practitioner)
         {
             object payload = ApiHelper.PayloadPractitioner(practitioner);
             return _sfmHandler.HandleAPICallPost(_sfmUrl, "/Practitioner", payload, _token, _pointOfCare);
         }
 
-        public Response UpdatePractitioner(RallavikPractitioner practitioner)
+        public Response UpdatePractitioner(OpusPractitioner practitioner)
         {
             object payload = ApiHelper.PayloadPractitioner(practitioner);
             return _sfmHandler.HandleAPICallPut(_sfmUrl, "/Practitioner/" + practitioner.Id, payload, _token, _pointOfCare);
@@ -229,7 +229,7 @@ namespace Rallavik.SFM
             return _sfmHandler.HandleAPICallGet(_sfmUrl, "/Person", _token, _pointOfCare);
         }
 
-        public Response CreatePerson(RallavikPerson person)
+        public Response CreatePerson(OpusPerson person)
         {
             object payload = ApiHelper.PayloadPerson(person);
             // An assistant is created as a Practitioner resource, built from the same person
@@ -242,7 +242,7 @@ namespace Rallavik.SFM
             return _sfmHandler.HandleAPICallPost(_sfmUrl, "/Person", payload, _token, _pointOfCare);
         }
 
-        public Response UpdatePerson(RallavikPerson person)
+        public Response UpdatePerson(OpusPerson person)
         {
             object payload = ApiHelper.PayloadPerson(person);
             if (person.Assistant)
@@ -256,19 +256,19 @@ namespace Rallavik.SFM
         /// <summary>
         /// Always targets /Person, even when Assistant is set.
         /// </summary>
-        public Response UpdateFirstAdminPerson(RallavikPerson person)
+        public Response UpdateFirstAdminPerson(OpusPerson person)
         {
             object payload = ApiHelper.PayloadPerson(person);
             return _sfmHandler.HandleAPICallPut(_sfmUrl, "/Person/" + person.Id, payload, _token, _pointOfCare);
         }
 
-        public Response CreateOrganization(RallavikOrganization organization)
+        public Response CreateOrganization(OpusOrganization organization)
         {
             object payload = ApiHelper.PayloadOrganization(organization);
             return _sfmHandler.HandleAPICallPost(_sfmUrl, "/Organization", payload, _token, _pointOfCare);
         }
 
-        public Response UpdateOrganization(RallavikOrganization organization)
+        public Response UpdateOrganization(OpusOrganization organization)
         {
             object payload = ApiHelper.PayloadOrganization(organization);
             return _sfmHandler.HandleAPICallPut(_sfmUrl, "/Organization/" + organization.Id, payload, _token, _pointOfCare);
