@@ -1,0 +1,13 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.BusinessLogic.Enums
+{
+    public enum ActorSelection
+    {
+        None = 0,
+        Employee = 1,
+        Business = 2,
+        All = 3,
+        Enterprise = 4,
+        EmployeeBusiness = 5
+    }
+}

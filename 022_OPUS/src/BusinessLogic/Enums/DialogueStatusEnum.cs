@@ -1,0 +1,11 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.BusinessLogic.Enums
+{
+    public enum DialogueStatusEnum
+    {
+        NOT_SET = 0,
+        UNREAD = 1,
+        READ = 2,
+        ANSWERD = 3
+    }
+}

@@ -1,0 +1,9 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.BusinessLogic.Enums
+{
+    public enum FileCopyMode
+    {
+        CLIPBOARD = 1,
+        FILE_BROWSER_DIALOG = 2
+    }
+}

@@ -1,0 +1,16 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.BusinessLogic.Enums
+{
+    public enum InvoiceStatusEnum
+    {
+        NONE = 0,
+        Exported = 1,
+        CREATED = 2,
+        REMINDER_1 = 3,
+        REMINDER_2_WARNING_SENDING_TO_INKASSO = 4,
+        SENT_TO_INKASSO = 5,
+        INVOICE_NOT_HANDLED_IN_OPUS = 6,
+        EXPORT_AT_SPECIFIC_DATE = 7,
+        ALL = 8
+    }
+}

@@ -1,0 +1,9 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.BusinessLogic.Enums
+{
+    public enum RemittanceRecordTransferredEnum
+    {
+        YES = 1,
+        NO = 2
+    }
+}

@@ -1,0 +1,16 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.BusinessLogic.Enums
+{
+    public enum RemittanceResponseStatusEnum
+    {
+        READ = 1,
+        UNREAD = 2,
+        CANCELLED = 3,
+        CANCELLATION = 4,
+        WAITING_TO_BE_CANCELLED = 5,
+        MODIFIED = 6,
+        MODIFICATION = 7,
+        WAITING_TO_BE_MODIFIED = 8,
+        CREATED_NOT_SEND = 9
+    }
+}

@@ -1,0 +1,11 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.BusinessLogic.Enums
+{
+    public enum SFMPortal
+    {
+        None = 0,
+        Patient = 1,
+        Enterprise = 2,
+        HealthCare = 3
+    }
+}

@@ -1,0 +1,12 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+using System;
+
+namespace OPUS.Data.Main
+{
+    [Flags]
+    public enum OfficeDataSelection
+    {
+        None = 0,
+        Employee = 1
+    }
+}

@@ -1,0 +1,10 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.Data.Main
+{
+    public enum OrderByType
+    {
+        None = 0,
+        Asc = 1,
+        Desc = 2
+    }
+}

@@ -1,0 +1,19 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+using System;
+
+namespace OPUS.Data.Scheduler
+{
+    [Flags]
+    public enum BookingDataSelection
+    {
+        None = 0,
+        Period = 1,
+        Resource = 2,
+        Employee = 4,
+        Patient = 8,
+        User = 16,
+        Treatment = 32,
+        BookingHistory = 64,
+        SMS = 128
+    }
+}

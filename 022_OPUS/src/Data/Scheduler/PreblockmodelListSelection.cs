@@ -1,0 +1,10 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.Data.Scheduler
+{
+    public enum PreblockmodelListSelection
+    {
+        Employee = 1,
+        Business = 2,
+        Enterprise = 3
+    }
+}

@@ -1,0 +1,17 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+using System;
+
+namespace OPUS.Data.Scheduler
+{
+    [Flags]
+    public enum WaitingListDataSelection
+    {
+        None = 0,
+        Period = 1,
+        Appointments = 2,
+        Treatment = 4,
+        DentalRecord = 8,
+        BookingHistory = 16,
+        ExecuteOrder = 32
+    }
+}

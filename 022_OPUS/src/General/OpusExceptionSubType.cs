@@ -1,0 +1,23 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.General
+{
+    public enum OpusExceptionSubType
+    {
+        Unknown = 0,
+        DataNotFound = 1,
+        FKTVR2008 = 2,
+        BusinessForEmployeeIsNotSet = 3,
+        ContentNotFound = 4,
+        InvalidType = 5,
+        UserLicenseException = 6,
+        NONE_OF_THE_USERS_ARE_CONFIGURED = 7,
+        NoOpusException = 8,
+        eHalsomyndMedForsakringskassan = 9,
+        DBIncompatible = 10,
+        ConvertMethodNameFailed = 11,
+        UpdateCanceled = 12,
+        OriginalUpdateCanceled = 13,
+        Obsolete = 14,
+        GetBuildError = 15
+    }
+}

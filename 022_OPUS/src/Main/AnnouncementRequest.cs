@@ -1,0 +1,11 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.Main
+{
+    public enum AnnouncementRequest
+    {
+        KI = 1,
+        ImportFromFolkeregister = 2,
+        Brilato = 3,
+        Lordalia = 4
+    }
+}

@@ -1,0 +1,8 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.Main
+{
+    public enum DentalCareContractCreationType
+    {
+        FK = 1
+    }
+}

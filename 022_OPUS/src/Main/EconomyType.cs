@@ -1,0 +1,10 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.Main
+{
+    public enum EconomyType
+    {
+        None = 0,
+        President = 1,
+        IntelliCount = 2
+    }
+}

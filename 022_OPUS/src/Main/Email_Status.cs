@@ -1,0 +1,9 @@
+// Written from its callers: the members are those the code uses; the numbering follows first use.
+namespace OPUS.Main
+{
+    public enum Email_Status
+    {
+        Scheduled = 1,
+        Sent = 2
+    }
+}
