@@ -13,5 +13,7 @@ public enum Country : int
     Sweden      = 8,
     Denmark     = 16,
     Finland     = 32,
-    Iceland     = 64
+    Iceland     = 64,
+    Germany     = 128,
+    Other       = 256
 }

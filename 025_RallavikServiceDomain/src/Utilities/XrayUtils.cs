@@ -4,7 +4,7 @@ using System.Diagnostics;
 
 namespace Rallavik.Service.Domain.Utilities;
 
-public class XrayUtils
+public static class XrayUtils
 {
     /// <summary>
     /// Returns the unescaped value of the first "key=value" line whose key matches exactly, or an
@@ -31,7 +31,7 @@ public class XrayUtils
     /// <summary>
     /// Cuts s to at most lenght characters; a shorter string is returned unchanged.
     /// </summary>
-    public static string TrimString(string s, int lenght)
+    public static string TrimString(this string s, int lenght)
     {
         if (s.Length <= lenght)
         {
@@ -40,7 +40,7 @@ public class XrayUtils
         return s.Substring(0, lenght);
     }
 
-    public static string ReplaceXmlCharacters(string s)
+    public static string ReplaceXmlCharacters(this string s)
     {
         // The ampersand must be escaped first, or the ampersands in the entities added below would
         // be escaped a second time.
@@ -77,7 +77,7 @@ public class XrayUtils
     /// Maps only the four capitals named in the trailing comments; any other character is returned
     /// as is.
     /// </summary>
-    public static char ReplaceCapitalSwedenNorwayLetters(char c)
+    public static char ReplaceCapitalSwedenNorwayLetters(this char c)
     {
         c = c == 197 ? 'Z' : c; //Å
         c = c == 216 ? 'Y' : c; //Ø
@@ -87,7 +87,7 @@ public class XrayUtils
         return c;
     }
 
-    public static string ParseDateToSpecificFormat(string strDate, string format)
+    public static string ParseDateToSpecificFormat(this string strDate, string format)
     {
         // Input must be exactly six digits in yyMMdd form or ParseExact throws; the two-digit year
         // is resolved by the en-US calendar rules.

@@ -4,7 +4,7 @@ public class ErrorValue
 {
     public ErrorValue(
         string errorMessage,
-        string propertyName)
+        string propertyName = null)
     {
         ErrorMessage = errorMessage;
         PropertyName = propertyName;

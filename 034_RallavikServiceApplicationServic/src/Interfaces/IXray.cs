@@ -11,7 +11,7 @@ public interface IXRay
 {
     string Id { get; set; }
     XRayType XRayType { get; set; }
-    Task<XRayPatient> GetPatient(string ssn, int? patientNumber);
+    Task<XRayPatient> GetPatient(string ssn, int? patientNumber = null);
     Task<XRayStudy> GetStudyById(XRayPatient patient, string uid);
     bool IsEnabled();
     bool IsInstalled();

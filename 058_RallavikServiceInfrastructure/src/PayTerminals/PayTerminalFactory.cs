@@ -31,7 +31,7 @@ public class PayTerminalFactory : IPayTerminalFactory
                 var belrirexTerminal = _provider.GetService<BelrirexPayTerminal>();
                 belrirexTerminal.Settings = settings;
                 return belrirexTerminal;
-            case PayTerminalTypeCloud.SwedbankPayEE:
+            case PayTerminalTypeCloud.SwedbankPay:
                 var swedbankPayEETerminal = _provider.GetService<SwedbankPayTerminal>();
                 swedbankPayEETerminal.Settings = settings;
                 return swedbankPayEETerminal;
@@ -52,7 +52,7 @@ public class PayTerminalFactory : IPayTerminalFactory
                 var belrirexTerminal = _provider.GetService<BelrirexPayTerminal>();
                 belrirexTerminal.Settings = settings;
                 return belrirexTerminal;
-            case PayTerminalTypeCloud.SwedbankPayEE:
+            case PayTerminalTypeCloud.SwedbankPay:
                 var swedbankPayEETerminal = _provider.GetService<SwedbankPayTerminal>();
                 swedbankPayEETerminal.Settings = settings;
                 return swedbankPayEETerminal;

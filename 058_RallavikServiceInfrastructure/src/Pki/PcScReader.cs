@@ -91,13 +91,13 @@ namespace Rallavik.Service.Infrastructure.Pki
 
             // When the watched reader switches, the previous monitor is replaced without being
             // cancelled or disposed.
-            await _hub.Clients.All.ReceiveDeviceStatus(PkiDeviceState.Connected);
+            await _hub.Clients.All.ReceiveDeviceStatus(PkiDeviceState.Attached);
 
             var monitorFactory = MonitorFactory.Instance;
             _readerMonitor = monitorFactory.Create(PCSC.SCardScope.System);
             _readerMonitor.CardInserted += async (sender, e) =>
             {
-                await _hub.Clients.All.ReceiveDeviceStatus(PkiDeviceState.CardPresented);
+                await _hub.Clients.All.ReceiveDeviceStatus(PkiDeviceState.CardInserted);
             };
             _readerMonitor.CardRemoved += async (sender, e) =>
             {

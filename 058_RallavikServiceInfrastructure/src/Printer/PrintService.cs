@@ -1,5 +1,4 @@
 using System.Drawing.Printing;
-using Rallavik.Service.ApplicationServices.Features.Printer.Enums;
 using Rallavik.Service.ApplicationServices.Features.Printer.Interfaces;
 using Rallavik.Service.Domain.Features.Printer;
 

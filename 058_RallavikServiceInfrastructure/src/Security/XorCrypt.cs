@@ -2,7 +2,7 @@ using System.Text;
 
 namespace Rallavik.Service.Infrastructure.Security
 {
-    public class XorCrypt
+    public static class XorCrypt
     {
         private const string NewLineKeyword = "{decrypt}";
         private const short CarriageReturn = 13;
@@ -12,7 +12,7 @@ namespace Rallavik.Service.Infrastructure.Security
         /// Runs a repeating-key XOR over the text, but output is taken only where the result is
         /// printable ASCII (32..126); any other character is kept as it is.
         /// </summary>
-        public static string Decrypt(string data, string key = "XOR_KEY_PLACEHOLDER")
+        public static string Decrypt(this string data, string key = "XOR_KEY_PLACEHOLDER")
         {
             if (string.IsNullOrEmpty(data))
             {

@@ -10,7 +10,7 @@ public class DisabledXRay : IXRay
 
     public DisabledXRay()
     {
-        XRayType = XRayType.Disabled;
+        XRayType = XRayType.None;
     }
 
     public async Task<XRayPatient> GetPatient(string ssn, int? patientNumber)

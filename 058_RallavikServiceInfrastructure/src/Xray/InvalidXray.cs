@@ -9,7 +9,7 @@ public class InvalidXRay : IXRay
     public XRayType XRayType { get; set; }
     public InvalidXRay()
     {
-        XRayType = XRayType.Disabled;
+        XRayType = XRayType.None;
     }
 
     public async Task<XRayPatient> GetPatient(string ssn, int? patientNumber)

@@ -14,7 +14,7 @@ public class OnepixXRay : IXRay
     public OnepixXRay()
     {
         DataFactory = new CDRDataFactoryClass();
-        XRayType = XRayType.Onepix;
+        XRayType = XRayType.Schick;
     }
 
     public async Task<XRayPatient> GetPatient(string ssn, int? patientNumber)

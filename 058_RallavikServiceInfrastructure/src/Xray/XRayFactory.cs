@@ -15,7 +15,7 @@ public class XRayFactory : IXrayFactory
 
         switch (xrayType)
         {
-            case XRayType.Onepix: iXrayProvider = new OnepixXRay(); break;
+            case XRayType.Schick: iXrayProvider = new OnepixXRay(); break;
             case XRayType.Romexis: iXrayProvider = new RomexisXRay(XRayStartMode.OpenXrayApplicationAndGetPatientData); break;
             default: return new DisabledXRay();
         }

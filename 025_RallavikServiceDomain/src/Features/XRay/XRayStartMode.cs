@@ -18,5 +18,9 @@ public enum XRayStartMode
     [Display(Name = "BackgroundChange")]
     BackgroundChange = 3,
     [Display(Name = "ManualPreview")]
-    ManualPreview = 4
+    ManualPreview = 4,
+    [Display(Name = "OpenXrayApplicationAndGetPatientData")]
+    OpenXrayApplicationAndGetPatientData = 5,
+    [Display(Name = "GetPatientDataOnly")]
+    GetPatientDataOnly = 6
 }

@@ -9,7 +9,7 @@ public enum PayTerminalTypeCloud
 
 public enum TransactionTypeEnum
 {
-    Pay,
+    Payment,
     Refund
 }
 #nullable restore

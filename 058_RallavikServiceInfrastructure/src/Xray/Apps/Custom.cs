@@ -173,6 +173,6 @@ public class Custom : IXrayApp
         }
         string contents = stringBuilder.ToString();
         File.WriteAllText(text6, contents);
-        XrayUtils.StartProcess(_path, "", waitForExit: true, ProcessWindowStyle.Normal);
+        XrayUtils.StartProcess(_path, "", useShellExecute: true, ProcessWindowStyle.Normal);
     }
 }

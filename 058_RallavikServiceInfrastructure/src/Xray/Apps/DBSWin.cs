@@ -40,6 +40,6 @@ public class DBSWin : IXrayApp
        _birthDate = XrayUtils.ParseDateToSpecificFormat(_birthDate, "dd.MM.yyyy");
         string contents = string.Format("{0};{1};{2};{3};", _lastName, _firstName, _birthDate, _patientSsn);
         System.IO.File.WriteAllText(_folder, contents);
-        XrayUtils.StartProcess(_path, "", waitForExit: false, ProcessWindowStyle.Normal);
+        XrayUtils.StartProcess(_path, "", useShellExecute: false, ProcessWindowStyle.Normal);
     }
 }

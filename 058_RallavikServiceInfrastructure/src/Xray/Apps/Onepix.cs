@@ -2,7 +2,6 @@ using Microsoft.CSharp.RuntimeBinder;
 using Microsoft.VisualBasic;
 using Rallavik.Service.ApplicationServices.Interfaces;
 using Rallavik.Service.Domain.Features.XRay.Models.Requests;
-using Rallavik.Service.Domain.Features.XRay.Models.Responses;
 using Rallavik.Service.Domain.Utilities;
 
 namespace Rallavik.Service.Infrastructure.Xray.Apps;

@@ -1,7 +1,6 @@
 using Microsoft.VisualBasic;
 using Rallavik.Service.ApplicationServices.Interfaces;
 using Rallavik.Service.Domain.Features.XRay.Models.Requests;
-using Rallavik.Service.Domain.Features.XRay.Models.Responses;
 using Rallavik.Service.Domain.Utilities;
 using OpenMode = Microsoft.VisualBasic.OpenMode;
 

@@ -1,6 +1,5 @@
 using Rallavik.Service.ApplicationServices.Interfaces;
 using Rallavik.Service.Domain.Features.XRay.Models.Requests;
-using Rallavik.Service.Domain.Features.XRay.Models.Responses;
 using Rallavik.Service.Domain.Utilities;
 using System.Diagnostics;
 

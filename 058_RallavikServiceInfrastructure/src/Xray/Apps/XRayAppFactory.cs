@@ -28,9 +28,9 @@ public class XRayAppFactory : IXrayAppFactory
         return openXRayRequest.XRaySettings.Type switch
         {
             XRayType.DentalEye => new DentalEye(openXRayRequest),
-            XRayType.Onepix or XRayType.OnepixW => new Onepix(openXRayRequest),
+            XRayType.Schick or XRayType.OnepixCloud => new Onepix(openXRayRequest),
             XRayType.Gendex => new Gendex(openXRayRequest),
-            XRayType.RomexisDimaxis => new RomexisDimaxis(openXRayRequest),
+            XRayType.Romexis => new RomexisDimaxis(openXRayRequest),
             XRayType.XVAssistant => new XVAssistant(openXRayRequest),
             XRayType.CliniView => new CliniView(openXRayRequest),
             XRayType.Carestream => new Carestream(openXRayRequest),
@@ -40,7 +40,7 @@ public class XRayAppFactory : IXrayAppFactory
             XRayType.Vipersoft => new Vipersoft(openXRayRequest),
             XRayType.DentalVision => new DentalVision(openXRayRequest),
             XRayType.DBSWin => new DBSWin(openXRayRequest),
-            XRayType.VisiQuickCygnusMedia => new VisiQuickCygnusMedia(openXRayRequest),
+            XRayType.CygnusMedia => new VisiQuickCygnusMedia(openXRayRequest),
             XRayType.Onyx => new Onyx(openXRayRequest),
             XRayType.Custom => new Custom(openXRayRequest),
             XRayType.ImageBank => new ImageBank(openXRayRequest),

@@ -1,0 +1,8 @@
+namespace Rallavik.Service.Infrastructure;
+
+/// <summary>
+/// Client contract for the CloudConnect hub (/ccHub).
+/// </summary>
+public interface ICloudConnectHub
+{
+}
