@@ -1,3 +1,4 @@
+using System.Collections.Generic;
 using System.Configuration;
 
 namespace Rallavik.Backup
@@ -35,6 +36,11 @@ namespace Rallavik.Backup
     public void Add(BackupConfiguration config)
     {
       BaseAdd(config);
+    }
+
+    public new IEnumerator<BackupConfiguration> GetEnumerator()
+    {
+      for (var i = 0; i < Count; i++) yield return (BackupConfiguration)BaseGet(i);
     }
 
     public new void Clear()

@@ -187,7 +187,7 @@ namespace Rallavik.Backup
         protectedConfig.Providers.Clear();
         var providerSettings = new ProviderSettings(
           "OpusConfigurationProtectionProvider",
-          "Opus.Service.TripleDESProtectedConfigurationProvider, Opus.Service");
+          "Rallavik.Service.TripleDESProtectedConfigurationProvider, Opus.Service");
 
         protectedConfig.Providers.Add(providerSettings);
       }

@@ -1,4 +1,3 @@
-using Opus.DomainFramework;
 
 namespace Rallavik.SkaPa
 {

@@ -39,7 +39,7 @@ namespace Rallavik.SkaPa
                                   + " can hold a maximum of "
                                   + FieldType.GetSkaPaFileFieldTypeLength() + " characters .");
             }
-            if (FieldType.GetSkaPaFileFieldTypeOptionality() == SkaPaFileFieldOptionalityType.M)
+            if (FieldType.GetSkaPaFileFieldTypeOptionality() == SkaPaFileFieldOptionalityType.OBL)
             {
                 // A mandatory field fails only on exactly ""; whitespace counts as a value.
                 if (Text == "")

@@ -1,4 +1,3 @@
-using Rallavik.Service.Log;
 
 namespace Rallavik.SkaPa
 {
