@@ -1,6 +1,7 @@
 using Rallavik.EPrescription.Finnish.Commands;
 using Rallavik.EPrescription.Finnish.Commands.Archive;
 using Rallavik.EPrescription.Finnish.Commands.Dental;
+using Rallavik.EPrescription.Finnish.Commands.CodeSystem;
 using Rallavik.EPrescription.Finnish.Commands.Prescription;
 using Rallavik.EPrescription.Finnish.Commands.ServiceEvents;
 using Rallavik.EPrescription.Finnish.Properties;
@@ -58,9 +59,9 @@ namespace Rallavik.EPrescription.Finnish
     #endregion
 
     private StartLogin.Response.SmartCardLoginResponse _handShakeData;
-    private Opus.EPrescription.Finnish.Commands.ConfirmLogin.Response _loginData;
-    private Opus.EPrescription.Finnish.Commands.ServiceEvents.OpenServiceEvent.Response _openedServiceEvent;
-    private Opus.EPrescription.Finnish.Commands.OpenPatient.Response _openPatientData;
+    private Rallavik.EPrescription.Finnish.Commands.ConfirmLogin.Response _loginData;
+    private Rallavik.EPrescription.Finnish.Commands.ServiceEvents.OpenServiceEvent.Response _openedServiceEvent;
+    private Rallavik.EPrescription.Finnish.Commands.OpenPatient.Response _openPatientData;
     private PatientSelection _selectedPatientAtLogin;
     private bool _isPatientUnderaged;
     private HealthcareUnderageDataRelease _dataReleaseToGuardian;
@@ -496,7 +497,7 @@ namespace Rallavik.EPrescription.Finnish
       }
     }
 
-    private void EndServiceEvent(Opus.EPrescription.Finnish.Commands.ServiceEvents.ServiceEvent serviceEvent)
+    private void EndServiceEvent(Rallavik.EPrescription.Finnish.Commands.ServiceEvents.ServiceEvent serviceEvent)
     {
       EndServiceEvent endServiceEvent = new EndServiceEvent();
       EndServiceEvent.Request request = new EndServiceEvent.Request(_loginData.Confirm.SessionId, _openPatientData.Data.PatientContextId);
@@ -736,7 +737,7 @@ namespace Rallavik.EPrescription.Finnish
 
     private bool ValidateInOpus(Response<ValidateLogin.Response> validateResponse)
     {
-      Opus.EPrescription.Finnish.Commands.ValidateLogin.SmartCardInfo data = validateResponse.SuccessResult.SmartCardLoginValidate.UserInfo;
+      Rallavik.EPrescription.Finnish.Commands.ValidateLogin.SmartCardInfo data = validateResponse.SuccessResult.SmartCardLoginValidate.UserInfo;
       // Login is accepted only when the card holder's registration number equals the employee set
       // in SetLoginData. A different card cancels the login.
       if (data.RegistrationNumber == _employeeRegistrationNumber)
@@ -1273,7 +1274,7 @@ namespace Rallavik.EPrescription.Finnish
       }
       try
       {
-        foreach (Opus.EPrescription.Finnish.Commands.ServiceEvents.ServiceEvent serviceEvent in paResponse.SuccessResult.GetServiceEvents.ServiceEvents)
+        foreach (Rallavik.EPrescription.Finnish.Commands.ServiceEvents.ServiceEvent serviceEvent in paResponse.SuccessResult.GetServiceEvents.ServiceEvents)
         {
           // Only events without an end time and started before today are handled. Today's events
           // are left alone because CreateOrOpenTodaysServiceEvent may reuse one of them right
@@ -1955,8 +1956,8 @@ namespace Rallavik.EPrescription.Finnish
         EntrySectionContent sscText = new EntrySectionContent(StructuredContentType.Text);
         sscText.Text = new SCTextContent(fullHealthDeclaration);
         List<EntrySectionContent> sscTexts = new List<EntrySectionContent> { sscText };
-        EntrySection section = new EntrySection(HealthcareProcessPhase.Preparation, new EntrySectionTitle(TitleCodes.Medical_history), sscTexts);
-        List<EntrySection> sections = new List<EntrySection> { section };        
+        EntryContentSection section = new EntryContentSection(HealthcareProcessPhase.Preparation, new EntrySectionTitle(TitleCodes.Medical_history), sscTexts);
+        List<EntryContentSection> sections = new List<EntryContentSection> { section };        
         Entry entry = new Entry(EntryStatus.Complete, dataView, sections);
         CreateEntry.Request request = new CreateEntry.Request(_loginData.Confirm.SessionId, _openedServiceEvent.OpenServiceEvent.ContextId, entry);
         Response<CreateEntry.Response> response = new CreateEntry().Handle(request);

@@ -1,5 +1,6 @@
 using System.Text.RegularExpressions;
 using RestSharp.Serializers;
+using RestSharp.Serialization.Xml;
 
 namespace Rallavik.EPrescription.Finnish.Commands
 {
@@ -7,7 +8,7 @@ namespace Rallavik.EPrescription.Finnish.Commands
 	/// Wraps RestSharp's XmlSerializer and rewrites its output for some request types. The four
 	/// settings below pass straight through to the wrapped serializer.
 	/// </summary>
-	public class OpusXmlSerializer : ISerializer
+	public class OpusXmlSerializer : IXmlSerializer
 	{
 		private readonly XmlSerializer xmlSerializer = new XmlSerializer();
 
@@ -17,19 +18,19 @@ namespace Rallavik.EPrescription.Finnish.Commands
 			set { xmlSerializer.ContentType = value; }
 		}
 
-		string ISerializer.DateFormat
+		string IXmlSerializer.DateFormat
 		{
 			get { return xmlSerializer.DateFormat; }
 			set { xmlSerializer.DateFormat = value; }
 		}
 
-		string ISerializer.Namespace
+		string IXmlSerializer.Namespace
 		{
 			get { return xmlSerializer.Namespace; }
 			set { xmlSerializer.Namespace = value; }
 		}
 
-		string ISerializer.RootElement
+		string RestSharp.Serialization.IWithRootElement.RootElement
 		{
 			get { return xmlSerializer.RootElement; }
 			set { xmlSerializer.RootElement = value; }

@@ -3,6 +3,7 @@ namespace Rallavik.EPrescription.Finnish.Commands.Archive
     using System.Collections.Generic;
     using RestSharp.Deserializers;
     using RestSharp.Serializers;
+    using Rallavik.EPrescription.Finnish.Commands.ServiceEvents;
 
     /// <summary>
     /// Handles CreateEntry request from Archive.

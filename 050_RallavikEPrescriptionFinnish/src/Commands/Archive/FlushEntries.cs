@@ -1,4 +1,3 @@
-using FinnishCommon.Transport;
 using RestSharp.Serializers;
 
 namespace Rallavik.EPrescription.Finnish.Commands.Archive

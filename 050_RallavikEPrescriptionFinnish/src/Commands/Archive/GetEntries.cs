@@ -1,5 +1,4 @@
 using System.Collections.Generic;
-using FinnishCommon.Transport;
 using RestSharp.Deserializers;
 using RestSharp.Serializers;
 

@@ -75,6 +75,6 @@ namespace Rallavik.EPrescription.Finnish.Commands.Archive
 		/// </summary>
 		[SerializeAs(Name = "address")]
 		[DeserializeAs(Name = "address")]
-		public Address Address { get; set; }
+		public OpenPatient.Address Address { get; set; }
 	}
 }

@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using RestSharp.Deserializers;
 using RestSharp.Serializers;
+using Rallavik.EPrescription.Finnish.Commands.ServiceEvents;
 
 namespace Rallavik.EPrescription.Finnish.Commands.Archive
 {

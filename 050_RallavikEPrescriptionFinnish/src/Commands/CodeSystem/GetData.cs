@@ -1,6 +1,6 @@
 using System.Collections.Generic;
 using FinnishCommon;
-using FinnishCommon.Transport;
+using Rallavik.EPrescription.Finnish.Commands.Archive;
 using RestSharp.Deserializers;
 using RestSharp.Serializers;
 

@@ -4,7 +4,6 @@ using log4net;
 using RestSharp.Serializers;
 using RestSharp.Deserializers;
 using Rallavik.EPrescription.Finnish.Commands.Archive;
-using Rallavik.EPrescription.Finnish.Commands.GenericStructures;
 
 namespace Rallavik.EPrescription.Finnish.Commands.Dental
 {
