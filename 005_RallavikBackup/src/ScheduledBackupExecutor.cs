@@ -94,7 +94,7 @@ namespace Rallavik.Backup
         /// Only full backups (type D) written to the current _1_Week file count, so backups made
         /// elsewhere are ignored.
         /// </summary>
-        private DateTime? GetLastPerformedFullBackup() //will return null in the event that no full backups have ever been performed.
+        protected virtual DateTime? GetLastPerformedFullBackup() //will return null in the event that no full backups have ever been performed.
         {
             using (var sqlConnection = new SqlConnection(_configuration.ConnectionString))
             {
@@ -205,8 +205,7 @@ AND type='D'" //order by most recent to least recent
             {
                 try
                 {
-                    var backupHistory = BackupHistoryFetcher.FetchBackupHistory(backupFilename,
-                        _configuration.ConnectionString);                   
+                    var backupHistory = FetchBackupHistory(backupFilename);
                     completeLogChain = ValidateLastFullBackupDate(backupHistory);
                 }
                 catch (SqlException exception)
@@ -262,15 +261,7 @@ AND type='D'" //order by most recent to least recent
                 var queryParameters = queryBuilder.GenerateBackupParameters();
                 var querySet = new List<SqlQuery> { new SqlQuery(query, queryParameters) };
 
-                _sqlExecutor = new SqlExecutor2(_configuration.ConnectionString, querySet);
-                // Disposing ends the executor before the next step; the field remains set, so
-                // Cancel can still reach it until the finally clause.
-                using (_sqlExecutor)
-                {
-                    _sqlExecutor.ProgressUpdated += SqlExecutorOnProgressUpdated;
-                    _sqlExecutor.Error += SqlExecutorOnError;
-                    _sqlExecutor.Execute();
-                }
+                ExecuteQueries(querySet);
                 Logger.InfoFormat("Database \"{0}\" was successfully backed up to \"{1}\".", _configuration.DatabaseName,
                     backupFilename);
 
@@ -315,14 +306,7 @@ AND type='D'" //order by most recent to least recent
                             var secondaryQuery = secondaryQueryBuilder.GenerateBackupQuery();
                             var secondaryQueryParameters = secondaryQueryBuilder.GenerateBackupParameters();
                             var secondaryQuerySet = new SqlQuery(secondaryQuery, secondaryQueryParameters);
-                            _sqlExecutor = new SqlExecutor2(_configuration.ConnectionString, secondaryQuerySet);
-
-                            using (_sqlExecutor)
-                            {
-                                _sqlExecutor.ProgressUpdated += SqlExecutorOnProgressUpdated;
-                                _sqlExecutor.Error += SqlExecutorOnError;
-                                _sqlExecutor.Execute();
-                            }
+                            ExecuteQueries(new List<SqlQuery> { secondaryQuerySet });
                         }
                     }
                 }
@@ -346,6 +330,28 @@ AND type='D'" //order by most recent to least recent
             {
                 _sqlExecutor = null;
             }
+        }
+
+        /// <summary>
+        /// The backup statements run here, on the server; the msdb reads above and the file
+        /// history below are the executor's other SQL.
+        /// </summary>
+        protected virtual void ExecuteQueries(IEnumerable<SqlQuery> querySet)
+        {
+            _sqlExecutor = new SqlExecutor2(_configuration.ConnectionString, querySet);
+            // Disposing ends the executor before the next step; the field remains set, so
+            // Cancel can still reach it until the finally clause.
+            using (_sqlExecutor)
+            {
+                _sqlExecutor.ProgressUpdated += SqlExecutorOnProgressUpdated;
+                _sqlExecutor.Error += SqlExecutorOnError;
+                _sqlExecutor.Execute();
+            }
+        }
+
+        protected virtual DataTable FetchBackupHistory(string backupFilename)
+        {
+            return BackupHistoryFetcher.FetchBackupHistory(backupFilename, _configuration.ConnectionString);
         }
 
         private void SqlExecutorOnError(object sender, SqlErrorEventArgs e)
