@@ -50,8 +50,6 @@ namespace ADODB
             }
         }
 
-        public void Cancel() { }
-
         internal DbCommand CreateDbCommand(Connection conn)
         {
             DbCommand cmd = conn.CreateCommand(CommandText, CommandType, _parameters, NamedParameters);
@@ -79,23 +77,7 @@ namespace ADODB
         public DataTypeEnum Type { get; set; } = DataTypeEnum.adEmpty;
         public ParameterDirectionEnum Direction { get; set; } = ParameterDirectionEnum.adParamInput;
         public int Size { get; set; }
-        public byte Precision { get; set; }
-        public byte NumericScale { get; set; }
-        public int Attributes { get; set; }
         public object Value { get; set; } = DBNull.Value;
-
-        public void AppendChunk(object Val)
-        {
-            if (Val is byte[] && Value is byte[])
-            {
-                byte[] a = (byte[])Value, b = (byte[])Val, all = new byte[a.Length + b.Length];
-                Buffer.BlockCopy(a, 0, all, 0, a.Length);
-                Buffer.BlockCopy(b, 0, all, a.Length, b.Length);
-                Value = all;
-            }
-            else if (Val is byte[]) Value = Val;
-            else Value = (Value is string ? (string)Value : "") + Convert.ToString(Val);
-        }
 
         internal void Fill(DbParameter dp)
         {
@@ -113,11 +95,6 @@ namespace ADODB
                 else dp.DbType = DbTypeOf(Type);
             }
             if (Size != 0) dp.Size = Size;
-            if (sp != null && (Type == DataTypeEnum.adDecimal || Type == DataTypeEnum.adNumeric))
-            {
-                if (Precision > 0) sp.Precision = Precision;
-                sp.Scale = NumericScale;
-            }
             dp.Value = ToClr(Value, Type);
         }
 
@@ -138,7 +115,7 @@ namespace ADODB
                     case DataTypeEnum.adBigInt: return Convert.ToInt64(value, ci);
                     case DataTypeEnum.adDouble: return Convert.ToDouble(value, ci);
                     case DataTypeEnum.adSingle: return Convert.ToSingle(value, ci);
-                    case DataTypeEnum.adCurrency: case DataTypeEnum.adDecimal: case DataTypeEnum.adNumeric: case DataTypeEnum.adVarNumeric:
+                    case DataTypeEnum.adCurrency: case DataTypeEnum.adDecimal: case DataTypeEnum.adNumeric:
                         return Convert.ToDecimal(value, ci);
                     case DataTypeEnum.adBoolean:
                         if (value is string && double.TryParse((string)value, NumberStyles.Any, ci, out double d)) return d != 0;
@@ -170,7 +147,7 @@ namespace ADODB
                 case DataTypeEnum.adDouble: return SqlDbType.Float;
                 case DataTypeEnum.adSingle: return SqlDbType.Real;
                 case DataTypeEnum.adCurrency: return SqlDbType.Money;
-                case DataTypeEnum.adDecimal: case DataTypeEnum.adNumeric: case DataTypeEnum.adVarNumeric: return SqlDbType.Decimal;
+                case DataTypeEnum.adDecimal: case DataTypeEnum.adNumeric: return SqlDbType.Decimal;
                 case DataTypeEnum.adBoolean: return SqlDbType.Bit;
                 case DataTypeEnum.adDate: case DataTypeEnum.adDBTimeStamp: return SqlDbType.DateTime;
                 case DataTypeEnum.adDBDate: return SqlDbType.Date;
@@ -200,7 +177,7 @@ namespace ADODB
                 case DataTypeEnum.adDouble: return DbType.Double;
                 case DataTypeEnum.adSingle: return DbType.Single;
                 case DataTypeEnum.adCurrency: return DbType.Currency;
-                case DataTypeEnum.adDecimal: case DataTypeEnum.adNumeric: case DataTypeEnum.adVarNumeric: return DbType.Decimal;
+                case DataTypeEnum.adDecimal: case DataTypeEnum.adNumeric: return DbType.Decimal;
                 case DataTypeEnum.adBoolean: return DbType.Boolean;
                 case DataTypeEnum.adDate: case DataTypeEnum.adDBTimeStamp: return DbType.DateTime;
                 case DataTypeEnum.adDBDate: return DbType.Date;

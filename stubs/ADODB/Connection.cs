@@ -23,7 +23,6 @@ namespace ADODB
         int State { get; }
         Errors Errors { get; }
         Properties Properties { get; }
-        string DefaultDatabase { get; set; }
         void Open(string ConnectionString = "", string UserID = "", string Password = "", int Options = -1);
         void Close();
         Recordset Execute(string CommandText, out object RecordsAffected, int Options = -1);
@@ -69,30 +68,12 @@ namespace ADODB
         public int CommandTimeout { get { return _commandTimeout; } set { _commandTimeout = value; } }
         public int ConnectionTimeout { get { return _connectionTimeout; } set { _connectionTimeout = value; } }
         public CursorLocationEnum CursorLocation { get; set; } = CursorLocationEnum.adUseServer;
-        public ConnectModeEnum Mode { get; set; } = ConnectModeEnum.adModeUnknown;
-        public IsolationLevelEnum IsolationLevel { get; set; } = IsolationLevelEnum.adXactReadCommitted;
-        public int Attributes { get; set; }
-        public string Version { get { return "6.1"; } }
         public Errors Errors { get { return _errors; } }
         public Properties Properties { get { return new Properties(this); } }
 
         public int State
         {
             get { return _db != null && _db.State == System.Data.ConnectionState.Open ? (int)ObjectStateEnum.adStateOpen : (int)ObjectStateEnum.adStateClosed; }
-        }
-
-        public string DefaultDatabase
-        {
-            get
-            {
-                if (_db != null && _db.State == System.Data.ConnectionState.Open) return _db.Database;
-                return Properties["Initial Catalog"].Value as string ?? "";
-            }
-            set
-            {
-                if (_db != null && _db.State == System.Data.ConnectionState.Open) _db.ChangeDatabase(value);
-                else Properties["Initial Catalog"].Value = value;
-            }
         }
 
         internal DbConnection DbConnection
@@ -135,8 +116,6 @@ namespace ADODB
             _db.Dispose();
             _db = null;
         }
-
-        public void Cancel() { }
 
         public Recordset Execute(string CommandText, [Optional] out object RecordsAffected, int Options = -1)
         {
@@ -195,23 +174,6 @@ namespace ADODB
             try { _tx.Rollback(); }
             catch (Exception ex) { throw _errors.Fail(ex); }
             finally { _tx = null; }
-        }
-
-        public Recordset OpenSchema(SchemaEnum Schema, object Restrictions = null, object SchemaID = null)
-        {
-            string name;
-            switch (Schema)
-            {
-                case SchemaEnum.adSchemaTables: name = "Tables"; break;
-                case SchemaEnum.adSchemaColumns: name = "Columns"; break;
-                case SchemaEnum.adSchemaIndexes: name = "Indexes"; break;
-                case SchemaEnum.adSchemaProcedures: name = "Procedures"; break;
-                case SchemaEnum.adSchemaViews: name = "Views"; break;
-                default: name = "MetaDataCollections"; break;
-            }
-            Recordset rs = new Recordset();
-            rs.OpenFromTable(DbConnection.GetSchema(name), this, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly, name);
-            return rs;
         }
 
         public void Dispose() { if (_db != null) { _db.Dispose(); _db = null; } }

@@ -60,12 +60,7 @@ namespace ADODB
         public CursorLocationEnum CursorLocation { get; set; } = CursorLocationEnum.adUseServer;
         public int CacheSize { get; set; } = 1;
         public int MaxRecords { get; set; }
-        public int PageSize { get; set; } = 10;
         public string Index { get; set; } = "";
-        public MarshalOptionsEnum MarshalOptions { get; set; }
-        public bool StayInSync { get; set; } = true;
-        public string DataMember { get; set; } = "";
-        public object DataSource { get; set; }
 
         /// <summary>VB's rs("x") and rs!x: the Field of that name (reads give the Field; assignments set its Value).</summary>
         public object this[object Index]
@@ -94,15 +89,11 @@ namespace ADODB
             }
         }
 
-        public EditModeEnum EditMode { get { CheckOpen(); return _edit; } }
-
         public bool EOF { get { CheckOpen(); return _edit != EditModeEnum.adEditAdd && (_rows.Count == 0 || _pos >= _rows.Count); } }
 
         public bool BOF { get { CheckOpen(); return _edit != EditModeEnum.adEditAdd && (_rows.Count == 0 || _pos < 0); } }
 
         public int RecordCount { get { CheckOpen(); return _rows.Count; } }
-
-        public int PageCount { get { CheckOpen(); return PageSize <= 0 ? -1 : (_rows.Count + PageSize - 1) / PageSize; } }
 
         public int AbsolutePosition
         {
@@ -115,42 +106,6 @@ namespace ADODB
                 return _pos + 1;
             }
             set { CheckOpen(); CommitPending(); _currentDeleted = false; _pos = Math.Max(-1, Math.Min(_rows.Count, value - 1)); }
-        }
-
-        public int AbsolutePage
-        {
-            get { int p = AbsolutePosition; return p < 1 ? p : (p - 1) / Math.Max(1, PageSize) + 1; }
-            set { AbsolutePosition = (value - 1) * Math.Max(1, PageSize) + 1; }
-        }
-
-        public object Bookmark
-        {
-            get { return CurrentRow(); }
-            set
-            {
-                CheckOpen();
-                CommitPending();
-                int i = _rows.IndexOf(value as DataRow);
-                if (i < 0) throw AdoError.Create(ErrorValueEnum.adErrInvalidArgument, "Arguments are of the wrong type, are out of acceptable range, or are in conflict with one another.");
-                _currentDeleted = false;
-                _pos = i;
-            }
-        }
-
-        public RecordStatusEnum Status
-        {
-            get
-            {
-                if (_edit == EditModeEnum.adEditAdd) return RecordStatusEnum.adRecNew;
-                DataRow r = CurrentRow();
-                switch (r.RowState)
-                {
-                    case DataRowState.Added: return RecordStatusEnum.adRecNew;
-                    case DataRowState.Modified: return RecordStatusEnum.adRecModified;
-                    case DataRowState.Deleted: return RecordStatusEnum.adRecDeleted;
-                    default: return RecordStatusEnum.adRecUnmodified;
-                }
-            }
         }
 
         public object Filter
@@ -304,11 +259,6 @@ namespace ADODB
             Rebuild();
         }
 
-        public void Resync(AffectEnum AffectRecords = AffectEnum.adAffectAll, ResyncEnum ResyncValues = ResyncEnum.adResyncAllValues)
-        {
-            Requery();
-        }
-
         public void Close()
         {
             CheckOpen();
@@ -339,12 +289,6 @@ namespace ADODB
             r._fields = new Fields(r);
             r.Rebuild();
             return r;
-        }
-
-        public Recordset NextRecordset([Optional] out object RecordsAffected)
-        {
-            RecordsAffected = 0;
-            return null;
         }
 
         // ---------------------------------------------------------------- moving
@@ -653,6 +597,9 @@ namespace ADODB
 
         internal DataTable Table { get { CheckOpen(); return _table; } }
 
+        internal sealed class ChunkState { public DataRow Row; public int Offset; }
+        internal readonly Dictionary<DataColumn, ChunkState> Chunks = new Dictionary<DataColumn, ChunkState>();
+
         internal DataRow CurrentRow()
         {
             CheckOpen();
@@ -675,44 +622,6 @@ namespace ADODB
         private static COMException NoCurrentRecord()
         {
             return AdoError.Create(ErrorValueEnum.adErrNoCurrentRecord, "Either BOF or EOF is True, or the current record has been deleted. Requested operation requires a current record.");
-        }
-
-        public object GetRows(int Rows = -1, object Start = null, object Fields = null)
-        {
-            CheckOpen();
-            int n = Rows < 0 ? _rows.Count - _pos : Math.Min(Rows, _rows.Count - _pos);
-            object[,] result = new object[_table.Columns.Count, Math.Max(0, n)];
-            for (int r = 0; r < n; r++)
-                for (int c = 0; c < _table.Columns.Count; c++) result[c, r] = _rows[_pos + r][c];
-            _pos += Math.Max(0, n);
-            return result;
-        }
-
-        public string GetString(StringFormatEnum StringFormat = StringFormatEnum.adClipString, int NumRows = -1, string ColumnDelimeter = "\t", string RowDelimeter = "\r", string NullExpr = "")
-        {
-            CheckOpen();
-            System.Text.StringBuilder sb = new System.Text.StringBuilder();
-            int n = NumRows < 0 ? _rows.Count - _pos : Math.Min(NumRows, _rows.Count - _pos);
-            for (int r = 0; r < n; r++)
-            {
-                DataRow row = _rows[_pos + r];
-                for (int c = 0; c < _table.Columns.Count; c++)
-                {
-                    object v = row[c];
-                    sb.Append(v is DBNull ? NullExpr : Convert.ToString(v, CultureInfo.CurrentCulture));
-                    sb.Append(c == _table.Columns.Count - 1 ? RowDelimeter : ColumnDelimeter);
-                }
-            }
-            _pos += Math.Max(0, n);
-            return sb.ToString();
-        }
-
-        public void Save(object Destination = null, PersistFormatEnum PersistFormat = PersistFormatEnum.adPersistADTG)
-        {
-            CheckOpen();
-            string path = Destination as string;
-            if (path == null) throw AdoError.Create(ErrorValueEnum.adErrInvalidArgument, "Arguments are of the wrong type, are out of acceptable range, or are in conflict with one another.");
-            _table.WriteXml(path, XmlWriteMode.WriteSchema);
         }
 
     }
@@ -759,8 +668,6 @@ namespace ADODB
     {
         private readonly Recordset _rs;
         private readonly DataColumn _col;
-        private DataRow _chunkRow;
-        private int _chunkOffset;
 
         internal Field(Recordset rs, DataColumn col) { _rs = rs; _col = col; }
 
@@ -777,24 +684,7 @@ namespace ADODB
             }
         }
 
-        public object OriginalValue
-        {
-            get { DataRow r = _rs.CurrentRow(); return r.HasVersion(DataRowVersion.Original) ? r[_col, DataRowVersion.Original] : r[_col]; }
-        }
-
-        public object UnderlyingValue { get { return OriginalValue; } }
-
         public DataTypeEnum Type { get { return TypeOf(_col.DataType); } }
-
-        public int DefinedSize
-        {
-            get
-            {
-                if (_col.DataType == typeof(string)) return _col.MaxLength > 0 ? _col.MaxLength : 1073741823;
-                if (_col.DataType == typeof(byte[])) return _col.MaxLength > 0 ? _col.MaxLength : 2147483647;
-                return SizeOf(_col.DataType);
-            }
-        }
 
         public int ActualSize
         {
@@ -808,59 +698,31 @@ namespace ADODB
             }
         }
 
-        public byte Precision { get { return (byte)(_col.DataType == typeof(decimal) ? 19 : 0); } }
-        public byte NumericScale { get { return (byte)(_col.DataType == typeof(decimal) ? 4 : 0); } }
-
-        public int Attributes
-        {
-            get
-            {
-                int a = (int)FieldAttributeEnum.adFldUpdatable | (int)FieldAttributeEnum.adFldMayBeNull;
-                if (_col.AllowDBNull) a |= (int)FieldAttributeEnum.adFldIsNullable;
-                if (_col.DataType == typeof(byte[]) || (_col.DataType == typeof(string) && _col.MaxLength < 0)) a |= (int)FieldAttributeEnum.adFldLong;
-                if (Array.IndexOf(_col.Table.PrimaryKey, _col) >= 0) a |= (int)FieldAttributeEnum.adFldKeyColumn;
-                return a;
-            }
-        }
-
         public object GetChunk(int Length)
         {
+            // Each call goes on where the last call on this column of this record stopped.
             DataRow row = _rs.CurrentRow();
-            if (!ReferenceEquals(row, _chunkRow)) { _chunkRow = row; _chunkOffset = 0; }
+            Recordset.ChunkState st;
+            if (!_rs.Chunks.TryGetValue(_col, out st) || !ReferenceEquals(st.Row, row))
+                _rs.Chunks[_col] = st = new Recordset.ChunkState { Row = row };
             object v = row[_col];
             if (v is DBNull) return DBNull.Value;
             if (v is byte[])
             {
                 byte[] b = (byte[])v;
-                int n = Math.Max(0, Math.Min(Length, b.Length - _chunkOffset));
+                int n = Math.Max(0, Math.Min(Length, b.Length - st.Offset));
                 if (n == 0) return DBNull.Value;
                 byte[] part = new byte[n];
-                Buffer.BlockCopy(b, _chunkOffset, part, 0, n);
-                _chunkOffset += n;
+                Buffer.BlockCopy(b, st.Offset, part, 0, n);
+                st.Offset += n;
                 return part;
             }
             string s = Convert.ToString(v);
-            int m = Math.Max(0, Math.Min(Length, s.Length - _chunkOffset));
+            int m = Math.Max(0, Math.Min(Length, s.Length - st.Offset));
             if (m == 0) return DBNull.Value;
-            string sp = s.Substring(_chunkOffset, m);
-            _chunkOffset += m;
+            string sp = s.Substring(st.Offset, m);
+            st.Offset += m;
             return sp;
-        }
-
-        public void AppendChunk(object Data)
-        {
-            DataRow row = _rs.CurrentRow();
-            object cur = row[_col];
-            if (Data is byte[])
-            {
-                byte[] add = (byte[])Data;
-                byte[] old = cur as byte[] ?? new byte[0];
-                byte[] all = new byte[old.Length + add.Length];
-                Buffer.BlockCopy(old, 0, all, 0, old.Length);
-                Buffer.BlockCopy(add, 0, all, old.Length, add.Length);
-                Value = all;
-            }
-            else Value = (cur is DBNull ? "" : Convert.ToString(cur)) + Convert.ToString(Data);
         }
 
         private object ToColumnValue(object value)

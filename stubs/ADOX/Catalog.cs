@@ -50,7 +50,9 @@ namespace ADOX
         /// <summary>Makes a new, empty database: only the machine's Jet/ACE engine can write that file format.</summary>
         public object Create(string ConnectString)
         {
-            Type engine = Type.GetTypeFromProgID("ADOX.Catalog");
+            Type engine = null;
+            try { engine = Type.GetTypeFromProgID("ADOX.Catalog"); }
+            catch (NotImplementedException) { } // Mono: no COM activation, so no Jet engine
             if (engine == null)
                 throw new COMException("Provider cannot be found. It may not be properly installed.", unchecked((int)0x800A0E7A));
             object native = Activator.CreateInstance(engine);

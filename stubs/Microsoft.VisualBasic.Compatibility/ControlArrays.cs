@@ -189,14 +189,6 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
         public event EventHandler TextUpdate;
     }
 
-    public class ListBoxArray : ControlArrayBase<ListBox>
-    {
-        public ListBoxArray() { }
-        public ListBoxArray(IContainer Container) : base(Container) { }
-        public event EventHandler SelectedIndexChanged;
-        public event EventHandler SelectedValueChanged;
-    }
-
     public class TextBoxArray : ControlArrayBase<TextBox>
     {
         public TextBoxArray() { }

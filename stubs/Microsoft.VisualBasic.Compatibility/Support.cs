@@ -85,11 +85,7 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
         // ---------------------------------------------------------------- fonts
 
         public static Font FontChangeBold(Font CurrentFont, bool Bold) { return Style(CurrentFont, FontStyle.Bold, Bold); }
-        public static Font FontChangeItalic(Font CurrentFont, bool Italic) { return Style(CurrentFont, FontStyle.Italic, Italic); }
         public static Font FontChangeUnderline(Font CurrentFont, bool Underline) { return Style(CurrentFont, FontStyle.Underline, Underline); }
-        public static Font FontChangeStrikeout(Font CurrentFont, bool Strikeout) { return Style(CurrentFont, FontStyle.Strikeout, Strikeout); }
-        public static Font FontChangeSize(Font CurrentFont, float Size) { return new Font(CurrentFont.FontFamily, Size, CurrentFont.Style, CurrentFont.Unit, CurrentFont.GdiCharSet, CurrentFont.GdiVerticalFont); }
-        public static Font FontChangeName(Font CurrentFont, string Name) { return new Font(Name, CurrentFont.Size, CurrentFont.Style, CurrentFont.Unit, CurrentFont.GdiCharSet, CurrentFont.GdiVerticalFont); }
 
         private static Font Style(Font f, FontStyle flag, bool on)
         {
@@ -114,10 +110,6 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
             return Application.StartupPath.TrimEnd('\\', '/');
         }
 
-        public static string GetEXEName()
-        {
-            return System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath);
-        }
 
         /// <summary>VB6 LoadResString: the string "str" + ID from the calling assembly's resources (the names the
         /// upgrade gave the VB6 string table).</summary>
@@ -127,11 +119,6 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
             return (string)FindResource(Assembly.GetCallingAssembly(), "str" + ID.ToString(CultureInfo.InvariantCulture));
         }
 
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        public static object LoadResPicture(int ID, int resType)
-        {
-            return FindResource(Assembly.GetCallingAssembly(), (resType == (int)LoadResConstants.ResIcon ? "ico" : resType == (int)LoadResConstants.ResCursor ? "cur" : "bmp") + ID.ToString(CultureInfo.InvariantCulture));
-        }
 
         private static object FindResource(Assembly asm, string name)
         {
