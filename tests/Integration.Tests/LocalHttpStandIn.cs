@@ -18,20 +18,22 @@ namespace Integration.Tests
 
         public string BaseUrl { get; private set; }
 
-        public LocalHttpStandIn(int status, string reply)
+        /// <param name="anyHost">Also answer requests for other host names (the stand-in then serves as
+        /// the HTTP proxy a test points WebRequest.DefaultWebProxy at).</param>
+        public LocalHttpStandIn(int status, string reply, bool anyHost = false)
         {
             var probe = new TcpListener(IPAddress.Loopback, 0);
             probe.Start();
             var port = ((IPEndPoint)probe.LocalEndpoint).Port;
             probe.Stop();
             BaseUrl = "http://127.0.0.1:" + port;
-            _http.Prefixes.Add(BaseUrl + "/");
+            _http.Prefixes.Add(anyHost ? "http://*:" + port + "/" : BaseUrl + "/");
             _http.Start();
             _received = Task.Run(() =>
             {
                 var context = _http.GetContext();
                 var body = new StreamReader(context.Request.InputStream).ReadToEnd();
-                var seen = context.Request.HttpMethod + " " + context.Request.Url.PathAndQuery + "\n" +
+                var seen = context.Request.HttpMethod + " " + (anyHost ? context.Request.Url.Host : "") + context.Request.Url.PathAndQuery + "\n" +
                            "Authorization: " + context.Request.Headers["Authorization"] + "\n" + body;
                 var bytes = Encoding.UTF8.GetBytes(reply);
                 context.Response.StatusCode = status;
