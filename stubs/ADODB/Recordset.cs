@@ -36,7 +36,7 @@ namespace ADODB
         void Delete(AffectEnum AffectRecords = AffectEnum.adAffectCurrent);
     }
 
-    public class Recordset : _Recordset, IDisposable
+    public class Recordset : _Recordset, IDisposable, System.ComponentModel.IListSource
     {
         private Connection _conn;
         private DbCommand _select;
@@ -273,6 +273,18 @@ namespace ADODB
         public void Cancel() { }
 
         public void Dispose() { _open = false; }
+
+        // A Recordset given as DataSource (reports, grids) binds as the rows it shows, as ADO's data binding offers them.
+        bool System.ComponentModel.IListSource.ContainsListCollection { get { return false; } }
+
+        IList System.ComponentModel.IListSource.GetList()
+        {
+            CheckOpen();
+            DataView view = new DataView(_table) { RowStateFilter = DataViewRowState.CurrentRows };
+            if (_filter is string) view.RowFilter = (string)_filter;
+            if (_sort.Length > 0) view.Sort = _sort;
+            return view;
+        }
 
         public Recordset Clone(LockTypeEnum LockType = LockTypeEnum.adLockUnspecified)
         {
