@@ -226,8 +226,8 @@ namespace Rallavik.Backup.ConfigurationTool
 				this._backups.Add(historyItem);
 				// Rows of other types are listed but counted in neither total. Example: Full, Log,
 				// Log gives 1 full and 2 log backups.
-				this.FullBackupCount += historyItem.Type == BackupSetType.DatabaseBackup ? 1 : 0;
-				this.LogBackupCount += historyItem.Type == BackupSetType.LogBackup ? 1 : 0;
+				this.FullBackupCount += historyItem.Type == BackupSetType.Database ? 1 : 0;
+				this.LogBackupCount += historyItem.Type == BackupSetType.Log ? 1 : 0;
 			}
 		}
 

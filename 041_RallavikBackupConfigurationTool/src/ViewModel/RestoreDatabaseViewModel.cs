@@ -238,9 +238,9 @@ namespace Rallavik.Backup.ConfigurationTool.ViewModel
 				_ignoreCheckChanged = true;
 
 				// Walks points from the highest Position down. Points after the clicked one are
-				// always unchecked. Earlier points stay checked only until the first FullLog point
+				// always unchecked. Earlier points stay checked only until the first full (Database) point
 				// at or below the clicked one is passed; everything older is unchecked. Example:
-				// positions 1 Full, 2 FullLog, 3 Log, click 3 → 3 unchanged, 2 checked, then 1
+				// positions 1 Database, 2 Database, 3 Log, click 3 → 3 unchanged, 2 checked, then 1
 				// unchecked.
 				int latestCheckedBackup = -1;
 				RestorePoint[] orderedList = RestorePoints.OrderByDescending(p => p.Position).ToArray();
@@ -256,18 +256,18 @@ namespace Rallavik.Backup.ConfigurationTool.ViewModel
 					if (point.Position == backupPosition)
 					{
 						// The clicked point's own Checked value is left as the user set it, but it
-						// still counts as the FullLog boundary.
-						if (point.BackupType == BackupSetType.FullLog)
+						// still counts as the Database boundary.
+						if (point.BackupType == BackupSetType.Database)
 							latestCheckedBackup = point.Position;
 
 						continue;
 					}
 
-					// Until a FullLog point has been seen, each earlier point is checked. Once one
+					// Until a Database point has been seen, each earlier point is checked. Once one
 					// has been seen, the rest are unchecked.
 					point.Checked = latestCheckedBackup < 0;
 
-					if (point.BackupType == BackupSetType.FullLog)
+					if (point.BackupType == BackupSetType.Database)
 						latestCheckedBackup = point.Position;
 				}
 			}
@@ -599,11 +599,11 @@ namespace Rallavik.Backup.ConfigurationTool.ViewModel
 
 		private void CancelExecute()
 		{
-			// When no restore is running, the command executes itself again. When one is running,
-			// the restorer is cancelled only after the user confirms.
+			// When no restore is running, the dialog closes. When one is running, the restorer is
+			// cancelled only after the user confirms.
 			if (!IsBusy)
 			{
-				CancelCommand.Execute(null);
+				OpenCloseView.CancelCommand.Execute(null);
 				return;
 			}
 
@@ -613,7 +613,7 @@ namespace Rallavik.Backup.ConfigurationTool.ViewModel
 			if (_databaseRestorer != null)
 			{
 				_databaseRestorer.Cancel(); 
-				CancelCommand.Execute(null);
+				OpenCloseView.CancelCommand.Execute(null);
 			}
 		}
 		#endregion

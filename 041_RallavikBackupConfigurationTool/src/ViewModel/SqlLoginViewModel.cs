@@ -185,7 +185,7 @@ namespace Rallavik.Backup.ConfigurationTool.ViewModel
                     // The open runs on a worker thread so the dialog stays responsive;
                     // ServerConnectionString is set there only when the open succeeds, and any
                     // failure to open surfaces at this await and lands in the catch below.
-                    await TaskEx.Run(
+                    await Task.Run(
                                     () =>
                                     {
                                         using (SqlConnection connection = new SqlConnection(connectionStringBuilder.ConnectionString))

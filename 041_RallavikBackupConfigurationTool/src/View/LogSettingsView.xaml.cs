@@ -1,0 +1,10 @@
+namespace Rallavik.Backup.ConfigurationTool.View
+{
+    public partial class LogSettingsView
+    {
+        public LogSettingsView()
+        {
+            InitializeComponent();
+        }
+    }
+}
