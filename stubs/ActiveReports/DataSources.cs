@@ -25,7 +25,13 @@ namespace DataDynamics.ActiveReports.DataSources
     {
         public OleDBDataSource() { }
         public OleDBDataSource(string connectionString, string sql) { ConnectionString = connectionString; SQL = sql; }
-        internal override DbConnection CreateConnection() { return new System.Data.OleDb.OleDbConnection(ConnectionString); }
+        internal override DbConnection CreateConnection()
+        {
+            // Mono's OleDbConnection throws from its constructor and again from its finalizer, which ends the process;
+            // so under Mono the same failure is reported here without making one.
+            if (Type.GetType("Mono.Runtime") != null) throw new NotImplementedException("OleDb is not implemented.");
+            return new System.Data.OleDb.OleDbConnection(ConnectionString);
+        }
     }
 
     public class SqlDBDataSource : SqlDataSourceBase
@@ -103,11 +109,21 @@ namespace DataDynamics.ActiveReports
         public SqlCursor(SqlDataSourceBase source)
         {
             DbConnection con = source.CreateConnection();
-            con.Open();
-            DbCommand cmd = con.CreateCommand();
-            cmd.CommandText = source.SQL;
-            cmd.CommandTimeout = source.CommandTimeout;
-            _inner = new ReaderCursor(cmd.ExecuteReader(), true, con);
+            try
+            {
+                con.Open();
+                DbCommand cmd = con.CreateCommand();
+                cmd.CommandText = source.SQL;
+                cmd.CommandTimeout = source.CommandTimeout;
+                _inner = new ReaderCursor(cmd.ExecuteReader(), true, con);
+            }
+            catch
+            {
+                // Mono's OleDb throws from Dispose as well; the finalizer must not throw it again at exit.
+                try { con.Dispose(); } catch (NotImplementedException) { }
+                GC.SuppressFinalize(con);
+                throw;
+            }
         }
         public override IList<string> Names => _inner.Names;
         public override bool Read() { return _inner.Read(); }
