@@ -9,7 +9,7 @@ namespace Rallavik.Online.OnlineBooking.Audit
 	[DataContract]
 	public class ServiceOutageAudit : AuditBase
 	{
-		public ServiceOutageAudit(NotificationMediaTextEnum purpose, string receiver, string sender, string accountId, string databaseIds)
+		public ServiceOutageAudit(SMSMediaTextEnum purpose, string receiver, string sender, string accountId, string databaseIds)
 		{
 			// Stores the enum member's name, not its number.
 			this.Purpose = purpose.ToString();

@@ -10,7 +10,7 @@ namespace Rallavik.Online.OnlineBooking.Audit
     [DataContract]
     public class SmsAudit : AuditBase
     {
-        public SmsAudit(NotificationMediaTextEnum purpose, string receiver, string sender, string subDomainName, string details)
+        public SmsAudit(SMSMediaTextEnum purpose, string receiver, string sender, string subDomainName, string details)
         {
             // Stores the enum member's name.
             this.Purpose = purpose.ToString();

@@ -80,7 +80,7 @@ namespace Rallavik.Online.OnlineBooking.Model
 
         [DataMember(Order = 7, IsRequired = true)]
         [Required]
-        public Guid OpusDatabaseID { get; set; }
+        public Guid RallavikDatabaseID { get; set; }
 
         [OnlyOnline]
         [DataMember(Order = 8)]
@@ -90,7 +90,7 @@ namespace Rallavik.Online.OnlineBooking.Model
         public List<AvailableTime> AvailableTimes { get; set; } = new List<AvailableTime>();
 
         [DataMember(Order = 10)]
-        public List<Treatment> Treatments { get; set; } = new List<Treatment>();
+        public List<AvailableAppointmentsSync.Treatment> Treatments { get; set; } = new List<AvailableAppointmentsSync.Treatment>();
 
         public DateRange Range
         {
@@ -137,7 +137,7 @@ namespace Rallavik.Online.OnlineBooking.Model
                 ClinicianID = ClinicianID,
                 End = End,
                 Start = Start,
-                OpusDatabaseID = OpusDatabaseID,
+                RallavikDatabaseID = RallavikDatabaseID,
                 RowVersion = RowVersion,
                 AvailableTimes = AvailableTimes,
                 Treatments = Treatments
@@ -199,7 +199,7 @@ namespace Rallavik.Online.OnlineBooking.Model
                                        ResourceId = availableTime.ResourceId,
                                        TreatmentID = treatment.TreatmentId,
                                        AllowAllReschedule = treatment.AllowAllReschedule,
-                                       OpusDatabaseID = OpusDatabaseID,
+                                       RallavikDatabaseID = RallavikDatabaseID,
                                        RowVersion = RowVersion
                                    };
                     yield return timeSlot;
@@ -282,7 +282,7 @@ namespace Rallavik.Online.OnlineBooking.Model
                         ResourceId = availableTime.ResourceId,
                         TreatmentID = treatment.TreatmentId,
                         AllowAllReschedule = treatment.AllowAllReschedule,
-                        OpusDatabaseID = OpusDatabaseID,
+                        RallavikDatabaseID = RallavikDatabaseID,
                         RowVersion = RowVersion
                     };
                     yield return timeSlot;
@@ -300,7 +300,7 @@ namespace Rallavik.Online.OnlineBooking.Model
         /// </summary>
         public bool IsFullySpecified()
         {
-            return ClinicID > 0 && ClinicianID > 0 && OpusDatabaseID != default && Treatments.HasItems() &&
+            return ClinicID > 0 && ClinicianID > 0 && RallavikDatabaseID != default && Treatments.HasItems() &&
                 Start > MinDateTime && End > Start;
         }
 
@@ -316,7 +316,7 @@ namespace Rallavik.Online.OnlineBooking.Model
             hashCode = (hashCode * -1521134295) + End.GetHashCode();
             hashCode = (hashCode * -1521134295) + ClinicID.GetHashCode();
             hashCode = (hashCode * -1521134295) + ClinicianID.GetHashCode();
-            hashCode = (hashCode * -1521134295) + OpusDatabaseID.GetHashCode();
+            hashCode = (hashCode * -1521134295) + RallavikDatabaseID.GetHashCode();
             hashCode = (hashCode * -1521134295) + AvailableTimes.GetSequenceHashCode();
             hashCode = (hashCode * -1521134295) + Treatments.GetSequenceHashCode();
 
@@ -328,7 +328,7 @@ namespace Rallavik.Online.OnlineBooking.Model
             return $"Start: [{Start}] End: [{End}]\r\n"
                    + $"Clinic: [{ClinicID}] Clinician: [{ClinicianID}]\r\n"
                    + $"Treatments: [{string.Join("; ", Treatments)}]\r\n"
-                   + $"DBID: [{OpusDatabaseID}]\r\n"
+                   + $"DBID: [{RallavikDatabaseID}]\r\n"
                    + $"AvailableTimes [{string.Join("; ", AvailableTimes)}]\r\n"
                    + $"TreatmentGroups [{string.Join("; ", Treatments)}]";
         }
@@ -342,7 +342,7 @@ namespace Rallavik.Online.OnlineBooking.Model
         {
             return timeSlot.ClinicID.Equals(ClinicID)
                    && timeSlot.ClinicianID.Equals(ClinicianID)
-                   && timeSlot.OpusDatabaseID.Equals(OpusDatabaseID)
+                   && timeSlot.RallavikDatabaseID.Equals(RallavikDatabaseID)
                    && timeSlot.Start.Equals(Start)
                    && timeSlot.End.Equals(End)
                    && timeSlot.AvailableTimes.SequenceEqual(AvailableTimes)

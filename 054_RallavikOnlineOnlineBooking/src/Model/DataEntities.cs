@@ -84,7 +84,7 @@ namespace Rallavik.Online.OnlineBooking.Model
         /// An enum name missing from TextContainer gives an empty string rather than throwing; a
         /// null dictionary would still throw.
         /// </summary>
-        public string GetTextContainerValue(NotificationMediaTextEnum keyEnum)
+        public string GetTextContainerValue(SMSMediaTextEnum keyEnum)
         {
             var key = keyEnum.ToString();
             return TextContainer.GetValueOrDefault(key, "");

@@ -1,4 +1,3 @@
-using Rallavik.Online.Infrastructure.DataBase;
 using System;
 using System.Runtime.Serialization;
 

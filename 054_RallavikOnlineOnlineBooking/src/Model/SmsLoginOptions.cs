@@ -1,4 +1,3 @@
-using Rallavik.Online.Infrastructure.DataBase;
 using System.Collections.Generic;
 using System.Runtime.Serialization;
 

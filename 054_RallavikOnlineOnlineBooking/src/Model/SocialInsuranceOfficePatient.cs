@@ -1,6 +1,5 @@
 using System;
 
-using Rallavik.Online.Infrastructure.DataBase;
 using Rallavik.Online.Infrastructure.Utils.Date;
 
 namespace Rallavik.Online.OnlineBooking.Model

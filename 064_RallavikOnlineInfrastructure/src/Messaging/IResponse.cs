@@ -10,7 +10,7 @@ namespace Rallavik.Online.Infrastructure.Messaging
         /// breaks existing clients.
         /// </summary>
         [DataMember(Order = 4)]
-        Guid OpusDatabaseID { get; set; }
+        Guid RallavikDatabaseID { get; set; }
 
         int ErrorCode { get; set; }
         string ErrorMessage { get; set; }

@@ -20,3 +20,18 @@ namespace Rallavik.Online.Infrastructure.Utils
         }       
     }
 }
+
+namespace Rallavik.Online.Infrastructure.Utils
+{
+    public static class EnumUtils
+    {
+        /// <summary>
+        /// Reads an enum value from its name or number, ignoring case; text that is neither throws
+        /// ArgumentException.
+        /// </summary>
+        public static T ParseEnum<T>(string value) where T : struct
+        {
+            return (T)Enum.Parse(typeof(T), value, true);
+        }
+    }
+}

@@ -5,10 +5,11 @@ using Rallavik.Online.Infrastructure.Extensions;
 using Rallavik.Online.Infrastructure.Utils.Date;
 using Rallavik.Online.OnlineBooking.Model.Appointments.FreeTimes.Intervals;
 using Rallavik.Online.OnlineBooking.Model.AvailableAppointmentsSync;
-using Treatment = Rallavik.Online.OnlineBooking.Model.AvailableAppointmentsSync.Treatment;
 
 namespace Rallavik.Online.OnlineBooking.Model.AppointmentBookings
 {
+    using Treatment = Rallavik.Online.OnlineBooking.Model.AvailableAppointmentsSync.Treatment;
+
     /// <summary>
     /// The short constructor sets TreatmentIds to an empty array rather than null.
     /// </summary>
@@ -137,8 +138,8 @@ namespace Rallavik.Online.OnlineBooking.Model.AppointmentBookings
 
                                 var completelyAvailableTime =
                                  new AvailableTime(usableTime.ResourceId,
-                                        new DateRange(ref availableTimeSpanStart, ref usableTimeSpanIntersection.From),
-                                        resourceAvailableQuota: maxConcurrentBookingsPerTimePeriod,
+                                        new DateRange(ref availableTimeSpanStart, in usableTimeSpanIntersection.From),
+                                        numberOfFreeEmployeeTimesLeft: maxConcurrentBookingsPerTimePeriod,
                                         maxConcurrentBookingsPerResource);
 
                                 MergeOrAppendToTimelist(availableTimes, completelyAvailableTime);
@@ -150,8 +151,8 @@ namespace Rallavik.Online.OnlineBooking.Model.AppointmentBookings
                             {
                                 var completelyAvailableTime =
                                  new AvailableTime(usableTime.ResourceId, usableTimeSpanIntersection,
-                                  resourceAvailableQuota: maxConcurrentBookingsPerTimePeriod - occupancy.NumberOfEmployeeBookings,
-                                  resourceQuota: maxConcurrentBookingsPerResource - occupancy.NumberOfResourceBookings);
+                                  numberOfFreeEmployeeTimesLeft: maxConcurrentBookingsPerTimePeriod - occupancy.NumberOfEmployeeBookings,
+                                  numberOfFreeResourceTimesLeft: maxConcurrentBookingsPerResource - occupancy.NumberOfResourceBookings);
 
                                 MergeOrAppendToTimelist(availableTimes, completelyAvailableTime);
                             }
@@ -165,7 +166,7 @@ namespace Rallavik.Online.OnlineBooking.Model.AppointmentBookings
                             var usableTimeRange = usableTime.Range;
                             var completelyAvailableTime =
                                 new AvailableTime(usableTime.ResourceId,
-                                    new DateRange(ref availableTimeSpanStart, ref usableTimeRange.To)
+                                    new DateRange(ref availableTimeSpanStart, in usableTimeRange.To)
                                     , maxConcurrentBookingsPerTimePeriod, maxConcurrentBookingsPerResource);
 
                             MergeOrAppendToTimelist(availableTimes, completelyAvailableTime);

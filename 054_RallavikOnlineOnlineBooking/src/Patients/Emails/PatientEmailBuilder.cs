@@ -36,7 +36,7 @@ namespace Rallavik.Online.OnlineBooking.Patients.Emails
         /// If this is never set, it keeps the enum's default value, and that value's name ends up
         /// in Email.Type.
         /// </summary>
-        public NotificationMediaTextEnum EmailPurpose { get; set; }
+        public SMSMediaTextEnum EmailPurpose { get; set; }
 
         public void AddClinic(Clinic clinic)
         {

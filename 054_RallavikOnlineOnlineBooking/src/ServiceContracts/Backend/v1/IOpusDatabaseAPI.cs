@@ -8,16 +8,16 @@ namespace Rallavik.Online.OnlineBooking.ServiceContracts.Backend.v1
     /// </summary>
     public interface IOpusDatabaseAPI
     {
-        OpusDatabase[] GetAllDatabases();
+        RallavikDatabase[] GetAllDatabases();
 
-        OpusDatabase GetDatabaseById(Guid id);
+        RallavikDatabase GetDatabaseById(Guid id);
 
-        void PostDatabase(OpusDatabase pOpusDatabase);
+        void PostDatabase(RallavikDatabase pOpusDatabase);
 
         /// <summary>
         /// Updates are sent as a diff, not as a whole record. The updated database is returned.
         /// </summary>
-        OpusDatabase PutDatabase(OpusDatabaseDiff opusDatabaseDiff);
+        RallavikDatabase PutDatabase(RallavikDatabaseDiff opusDatabaseDiff);
 
         void DeleteDatabase(Guid pOpusDatabaseID);
     }

@@ -9,16 +9,16 @@ namespace Rallavik.Online.OnlineBooking.ServiceContracts.Backend.v1
     /// </summary>
     public interface IOpusDatabaseController
     {
-        OpusDatabase[] GetAllDatabases();
+        RallavikDatabase[] GetAllDatabases();
 
-        Rallavik.Online.OnlineBooking.Model.OpusDatabase GetDatabase(Guid id);
+        Rallavik.Online.OnlineBooking.Model.RallavikDatabase GetDatabase(Guid id);
 
-        void PostDatabase(Rallavik.Online.OnlineBooking.Model.OpusDatabase pOpusDatabase);
+        void PostDatabase(Rallavik.Online.OnlineBooking.Model.RallavikDatabase pOpusDatabase);
 
         /// <summary>
         /// Takes a diff and returns the resulting database.
         /// </summary>
-        OpusDatabase PutDatabase(OpusDatabaseDiff opusDatabaseDiff);
+        RallavikDatabase PutDatabase(RallavikDatabaseDiff opusDatabaseDiff);
 
         void DeleteDatabase(Guid id);
     }

@@ -7,13 +7,13 @@ namespace Rallavik.Online.OnlineBooking.ServiceContracts.DesktopApplication.Clie
 /// </summary>
 public interface IOpusDatabaseV1Controller
 {
-    System.Collections.Generic.IList<Model.OpusDatabase> GetAllDatabases();
-    Model.OpusDatabase GetDatabase(Guid id);
-    void PostDatabase(Model.OpusDatabase pOpusDatabase);
+    System.Collections.Generic.IList<Model.RallavikDatabase> GetAllDatabases();
+    Model.RallavikDatabase GetDatabase(Guid id);
+    void PostDatabase(Model.RallavikDatabase pOpusDatabase);
     /// <summary>
     /// Returns the database as it stands after the diff, so callers can read it without a second
     /// Get.
     /// </summary>
-    Model.OpusDatabase PutDatabase(Model.OpusDatabaseDiff opusDatabaseDiff);
+    Model.RallavikDatabase PutDatabase(Model.RallavikDatabaseDiff opusDatabaseDiff);
     void DeleteDatabase(Guid id);
 }
