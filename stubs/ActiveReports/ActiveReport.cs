@@ -2,6 +2,9 @@
 // events in order (ReportStart, DataInitialize, FetchData per record until EOF or the data source ends, each section's
 // Format/BeforePrint/AfterPrint, ReportEnd), binds DataFields to the current record, keeps summaries, and lays the texts
 // the controls end with onto plain pages of Document (page height = paper height less margins, section heights in inches).
+// LayoutAction after a detail Format: PrintSection prints it, MoveLayout moves down by its height, NextRecord goes on to the
+// next record (without it the same record formats again). A report with no DataSource and no FetchData handler has one
+// record. Stand-in limits: the run stops at MaxPages pages, or after 10000 passes in a row that neither move nor advance.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -47,7 +50,8 @@ namespace DataDynamics.ActiveReports
         public float PrintWidth { get; set; } = 6.5f;
         public LayoutAction LayoutAction { get; set; } = LayoutAction.MoveLayout | LayoutAction.NextRecord | LayoutAction.PrintSection;
         public int PageNumber { get; private set; }
-        public int MaxPages { get; set; }
+        /// <summary>The report stops when its document reaches this many pages (0: no limit).</summary>
+        public int MaxPages { get; set; } = 10000;
         public string Name { get; set; }
         public string UserData { get; set; }
         public bool ShowParameterUI { get; set; } = true;
@@ -76,6 +80,7 @@ namespace DataDynamics.ActiveReports
         private sealed class Engine
         {
             private const LayoutAction Default = LayoutAction.MoveLayout | LayoutAction.NextRecord | LayoutAction.PrintSection;
+            private const int MaxStillPasses = 10000;
 
             private readonly ActiveReport _r;
             private readonly bool _sub;
@@ -131,12 +136,14 @@ namespace DataDynamics.ActiveReports
                         foreach (string n in _cursor.Names) _r.Fields.Add(n);
                     _r.DataInitialize?.Invoke(_r, EventArgs.Empty);
 
+                    // The first record is read before the first page, so headers bound to fields show it.
+                    bool has = Fetch(true);
                     StartPage();
                     if (_reportHeader != null) Print(_reportHeader, true);
 
                     bool any = false;
                     Dictionary<string, object> previous = null;
-                    while (!_r._stop && Fetch(!any))
+                    for (; has; has = !_r._stop && Fetch(false))
                     {
                         int level = GroupLevel(!any);
                         if (any && level < _groupHeaders.Count)
@@ -233,6 +240,7 @@ namespace DataDynamics.ActiveReports
             private void PrintDetail()
             {
                 if (_detail == null) return;
+                int still = 0;
                 do
                 {
                     _r.LayoutAction = Default;
@@ -249,6 +257,11 @@ namespace DataDynamics.ActiveReports
                     {
                         _y += _detail.Height;
                     }
+                    // A pass that neither moves the layout nor takes the next record can repeat without end; the
+                    // stand-in ends the report after MaxStillPasses such passes in a row.
+                    still = (a & (LayoutAction.MoveLayout | LayoutAction.NextRecord)) == 0 ? still + 1 : 0;
+                    if (still >= MaxStillPasses) _r._stop = true;
+                    if (_r.MaxPages > 0 && _r.Document.Pages.Count >= _r.MaxPages) _r._stop = true;
                     if (_r._stop) break;
                 } while ((_r.LayoutAction & LayoutAction.NextRecord) == 0);
                 _r.LayoutAction = Default;
