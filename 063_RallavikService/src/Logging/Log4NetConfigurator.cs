@@ -89,7 +89,7 @@ namespace Rallavik.Service.Logging
                 IAppender kprFileAppender = FileAppenderFactory.CreateKprFileAppender(
                                                                                 messageLayout,
                                                                                 logConfiguration.LogFileConfiguration.LogFileDirectory);
-                var kprLoggerRoot = (Logger)LogManager.GetLogger("Opus.Kpr").Logger;
+                var kprLoggerRoot = (Logger)LogManager.GetLogger("Rallavik.Kpr").Logger;
                 kprLoggerRoot.AddAppender(kprFileAppender);
                 kprLoggerRoot.Additivity = false;
             }
