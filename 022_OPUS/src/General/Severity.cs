@@ -3,10 +3,9 @@ namespace OPUS.General
 {
     public enum Severity
     {
-        GetDescriptio = 1,
-        Verbose = 2,
-        Info = 3,
-        Warning = 4,
-        Error = 5
+        Verbose = 1,
+        Info = 2,
+        Warning = 3,
+        Error = 4
     }
 }

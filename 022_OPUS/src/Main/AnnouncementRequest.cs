@@ -6,6 +6,8 @@ namespace OPUS.Main
         KI = 1,
         ImportFromFolkeregister = 2,
         Brilato = 3,
-        Lordalia = 4
+        Lordalia = 4,
+        Saro = 5,
+        InsertAnnouncements = 6
     }
 }

@@ -3,6 +3,22 @@ namespace OPUS.Main
 {
     public enum AuditSeverity
     {
-
+        Information = 1,
+        sMarked = 2,
+        Normal = 3,
+        Notice = 4,
+        Warning = 5,
+        asInformational = 6,
+        Low = 7,
+        Info = 8,
+        Medium = 9,
+        Average = 10,
+        Informational = 11,
+        NOTICE = 12,
+        High = 13,
+        Critical = 14,
+        AUDIT = 15,
+        INFORMATION = 16,
+        SuperUserInfo = 17
     }
 }

@@ -3,6 +3,36 @@ namespace OPUS.Main
 {
     public enum AuditTable
     {
-
+        None = 0,
+        Unknown = 0,
+        Dialog = 1,
+        tDiary = 2,
+        Generell = 3,
+        UNKNOWN = 4,
+        Email = 5,
+        SinglePatient = 6,
+        Journal = 7,
+        HealthNameTable = 8,
+        atPatient = 9,
+        Health_health = 10,
+        FunctionCall = 11,
+        Dental = 12,
+        TreatmentPlan = 13,
+        Actor = 14,
+        TableNotDefine = 15,
+        Patient = 16,
+        SMS = 17,
+        ProgramDefinedTable = 18,
+        Invalid = 19,
+        adrPatient = 20,
+        PATIENTS = 21,
+        PatientSupplementaryInformation = 22,
+        tBilling = 23,
+        DbTablePatient = 24,
+        Customer = 25,
+        CUSTOMER = 26,
+        NAME = 27,
+        PatientRecall = 28,
+        NotDefined = 29
     }
 }

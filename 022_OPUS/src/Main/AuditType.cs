@@ -3,6 +3,39 @@ namespace OPUS.Main
 {
     public enum AuditType
     {
-
+        None = 0,
+        Unknown = 0,
+        ConfidentialInformation = 1,
+        tText = 2,
+        Utfört = 3,
+        AddRow = 4,
+        Email = 5,
+        ActivateActor = 6,
+        Registration = 7,
+        Manuelly = 8,
+        atView = 9,
+        View = 10,
+        Unspecified = 11,
+        Print = 12,
+        Process = 13,
+        Transaction = 14,
+        Auto = 15,
+        User = 16,
+        Edit = 17,
+        Update = 18,
+        Change = 19,
+        System = 20,
+        Backend = 21,
+        Event = 22,
+        Read = 23,
+        DATAACCESS = 24,
+        PatientSupplementaryInfoRead = 25,
+        Security = 26,
+        Actor = 27,
+        Download = 28,
+        Select = 29,
+        REMOVE = 30,
+        ReadRow = 31,
+        PatientAudit = 32
     }
 }

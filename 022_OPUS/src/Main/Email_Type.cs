@@ -3,6 +3,10 @@ namespace OPUS.Main
 {
     public enum Email_Type
     {
-
+        Test = 1,
+        General = 2,
+        All = 3,
+        Recall = 4,
+        Scheduler = 5
     }
 }

@@ -7,6 +7,14 @@ namespace OPUS.Main
         DentalHygienist = 2,
         Specialist = 3,
         Ortodontic = 4,
-        Other = 5
+        Other = 5,
+        Thirdparty = 6,
+        Orthodontist = 7,
+        S = 8,
+        STUDENT = 9,
+        Student = 10,
+        DentalNurse = 11,
+        Receptionist = 12,
+        Administrator = 13
     }
 }

@@ -3,24 +3,23 @@ namespace OPUS.General.Xml
 {
     public enum ErrorCode
     {
-        ToStrin = 1,
-        MissingClinicNumber = 2,
-        WrongPreAssessmentSerialNumber = 3,
-        MissingPatientCategory = 4,
-        MissingAccountNumber = 5,
-        MissingCostCenter = 6,
-        MissingOrganisationNumber = 7,
-        General = 8,
-        MissingTreatmentRows = 9,
-        MissingInvoiceNoFromPatientJournal = 10,
-        MissingCountyForPatient = 11,
-        MismatchingCountyForPatient = 12,
-        MissingMunterClinicId = 13,
-        MissingEmployeePersonalNo = 14,
-        PatientFeeParsingFailed = 15,
-        MissingPatientPersonalNo = 16,
-        MissingDentistHSAId = 17,
-        UnableToSetVisitType = 18,
-        ExemptionCardNoExceeded = 19
+        MissingClinicNumber = 1,
+        WrongPreAssessmentSerialNumber = 2,
+        MissingPatientCategory = 3,
+        MissingAccountNumber = 4,
+        MissingCostCenter = 5,
+        MissingOrganisationNumber = 6,
+        General = 7,
+        MissingTreatmentRows = 8,
+        MissingInvoiceNoFromPatientJournal = 9,
+        MissingCountyForPatient = 10,
+        MismatchingCountyForPatient = 11,
+        MissingMunterClinicId = 12,
+        MissingEmployeePersonalNo = 13,
+        PatientFeeParsingFailed = 14,
+        MissingPatientPersonalNo = 15,
+        MissingDentistHSAId = 16,
+        UnableToSetVisitType = 17,
+        ExemptionCardNoExceeded = 18
     }
 }
