@@ -17,7 +17,23 @@ public static class DateTimeExtensions
     /// Looked up once when the class is first used; a host without this Windows zone id fails at
     /// that point, not at each call.
     /// </summary>
-    private static readonly TimeZoneInfo CestTimeZoneInfo = TimeZoneInfo.FindSystemTimeZoneById("Central European Standard Time");
+    private static readonly TimeZoneInfo CestTimeZoneInfo = FindCestTimeZone();
+
+    /// <summary>
+    /// Windows names the zone "Central European Standard Time"; Mono on Linux knows only the IANA
+    /// name of the same zone.
+    /// </summary>
+    private static TimeZoneInfo FindCestTimeZone()
+    {
+        try
+        {
+            return TimeZoneInfo.FindSystemTimeZoneById("Central European Standard Time");
+        }
+        catch (TimeZoneNotFoundException)
+        {
+            return TimeZoneInfo.FindSystemTimeZoneById("Europe/Warsaw");
+        }
+    }
 
     public static DateRange GetInterval(this DateTime fromDate, bool fromWeekStart, int numberOfDaysToDisplay, int daysPerWorkWeek)
     {

@@ -1,0 +1,46 @@
+using System;
+using Rallavik.Online.OnlineBooking.Model;
+using Rallavik.Online.OnlineBooking.Specifications;
+using Xunit;
+
+namespace OnlineBooking.Tests
+{
+    /// <summary>
+    /// Personal-number rules: the Luhn check of a normal number and the form of a temporary one.
+    /// </summary>
+    public class PersonalNumberTests
+    {
+        [Theory]
+        [InlineData("19811218-9876", true)]
+        [InlineData("198112189876", true)]
+        [InlineData("811218-9876", true)]
+        [InlineData("19811218-9877", false)]
+        public void A_normal_number_must_pass_the_Luhn_check(string number, bool valid)
+        {
+            var id = PersonalIdentification.Parse(number, "sv-SE");
+
+            Assert.Equal(new DateTime(1981, 12, 18), id.BirthDate);
+            Assert.Equal(valid, new NormalSocialSecurityNumberSpecification().IsSatisfied(id));
+        }
+
+        [Theory]
+        [InlineData("9T86", true)]
+        [InlineData("98T6", false)]
+        [InlineData("9876", false)]
+        public void A_temporary_number_has_letters_and_a_digit_third(string extraDigits, bool temporary)
+        {
+            var id = new PersonalIdentification(new DateTime(1981, 12, 18), extraDigits);
+
+            Assert.Equal(temporary, new ReserveSocialSecurityNumberSpecification().IsSatisfied(id));
+        }
+
+        [Fact]
+        public void A_Finnish_number_takes_its_century_from_the_sign()
+        {
+            var id = PersonalIdentification.Parse("131052A308T", "fi-FI");
+
+            Assert.Equal(new DateTime(2052, 10, 13), id.BirthDate);
+            Assert.Equal("308T", id.ExtraDigits);
+        }
+    }
+}
