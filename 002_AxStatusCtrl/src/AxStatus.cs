@@ -464,6 +464,22 @@ namespace AxStatusCtrl
             this.ocx.set_TnLWidth(ref index, param0);
         }
 
+        /// <summary>
+        /// TnLCaption and TnLTag as the indexed properties of the control, for callers that write
+        /// Status1.TnLTag(i) = "Prim"; both go through the get_ and set_ methods below.
+        /// </summary>
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(false)]
+        public virtual IndexedProperty<string> TnLCaption
+        {
+            get { return new IndexedProperty<string>(i => this.get_TnLCaption(ref i), (i, v) => this.set_TnLCaption(ref i, v)); }
+        }
+
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(false)]
+        public virtual IndexedProperty<string> TnLTag
+        {
+            get { return new IndexedProperty<string>(i => this.get_TnLTag(ref i), (i, v) => this.set_TnLTag(ref i, v)); }
+        }
+
         public virtual string get_TnLCaption(ref short index)
         {
             if (this.ocx == null)

@@ -30,6 +30,12 @@ namespace NorveRen
 	[ComImport]
 	public interface _ctl_Tenner
 	{
+		/// <summary>
+		/// The record whose marked teeth ReLoad and SaveData read and write.
+		/// </summary>
+		[DispId(1745027072)]
+		int ID { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(1745027072)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(1745027072)] set; }
+
 		[DispId(0)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		void ReLoad();
@@ -71,6 +77,9 @@ namespace NorveRen
 	[ComImport]
 	public class ctl_TennerClass : _ctl_Tenner, ctl_Tenner, __ctl_Tenner_Event
 	{
+		[DispId(1745027072)]
+		public virtual extern int ID { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(1745027072)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(1745027072)] set; }
+
 		[DispId(0)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		public virtual extern void ReLoad();

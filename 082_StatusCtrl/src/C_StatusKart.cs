@@ -78,6 +78,29 @@ namespace StatusCtrl
 	[ComImport]
 	public class StatusClass : _Status, Status, __Status_Event
 	{
+		[DispId(1745027113)]
+		public virtual extern float MtLeft { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027113)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027113)] set; }
+
+		[DispId(1745027112)]
+		public virtual extern float MtWidth { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027112)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027112)] set; }
+
+		[DispId(1745027111)]
+		public virtual extern string MtCaption { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027111)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027111)] [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+
+		[DispId(1745027110), ComAliasName("stdole.OLE_COLOR")]
+		public virtual extern uint MtBackColor { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027110)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027110)] set; }
+
+		[DispId(1745027109)]
+		public virtual extern string MtTag { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027109)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027109)] [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+
+		[MethodImpl(MethodImplOptions.InternalCall)]
+		[DispId(1745027119)]
+		public virtual extern float get_TnLLeft([In][Out] ref short Index);
+
+		[MethodImpl(MethodImplOptions.InternalCall)]
+		[DispId(1745027119)]
+		public virtual extern void set_TnLLeft([In][Out] ref short Index, [In] float p1);
+
 		/// <summary>
 		/// Bodies are provided by the COM runtime; the DispIds and the parameter order must match
 		/// the control's type library exactly, since calls are dispatched by them.
@@ -217,6 +240,15 @@ namespace StatusCtrl
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(1745027114)]
 		public virtual extern void set_PicLCaption([In][Out] ref short Index, [MarshalAs(UnmanagedType.BStr), In] String p1);
+
+		[method: MethodImpl(MethodImplOptions.InternalCall)]
+		public virtual extern event __Status_MtClickEventHandler MtClick;
+
+		[method: MethodImpl(MethodImplOptions.InternalCall)]
+		public virtual extern event __Status_TannPMouseDownEventHandler TannPMouseDown;
+
+		[method: MethodImpl(MethodImplOptions.InternalCall)]
+		public virtual extern event __Status_TnLClickEventHandler TnLClick;
 	}
 
 }

@@ -11,6 +11,20 @@ namespace StatusCtrl
     [ComImport, TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), Guid("F5690FFB-D733-4A0D-A35F-E7E40071367E")]
     public interface _Status
     {
+        [DispId(1745027113)]
+        float MtLeft { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027113)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027113)] set; }
+        [DispId(1745027112)]
+        float MtWidth { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027112)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027112)] set; }
+        [DispId(1745027111)]
+        string MtCaption { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027111)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027111)] [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+        [DispId(1745027110), ComAliasName("stdole.OLE_COLOR")]
+        uint MtBackColor { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027110)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027110)] set; }
+        [DispId(1745027109)]
+        string MtTag { [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027109)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027109)] [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(1745027119)]
+        float get_TnLLeft([In, Out] ref short Index);
+        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(1745027119)]
+        void set_TnLLeft([In, Out] ref short Index, [In] float p1);
         /// <summary>
         /// The width is passed by reference, so the control may write a value back into the
         /// caller's variable.
