@@ -104,5 +104,11 @@ namespace CTakt
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x60030030)]
         public virtual extern bool OKToSend([In][Out] ref int FHPId, [In][Out] ref short ErrCode, [In][Out][MarshalAs(UnmanagedType.BStr)] ref string ErrMsg);
+
+        [method: MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern event __BCTakt_CloseCtaktEventHandler CloseCtakt;
+
+        [method: MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern event __BCTakt_UpdateJournalEventHandler UpdateJournal;
     }
 }

@@ -6,7 +6,7 @@ namespace CTakt {
     /// Both events share one connection point and one list of sinks, one sink per subscribed
     /// handler.
     /// </summary>
-    internal sealed class __BCTakt_EventProvider : __BCTakt_Event, System.IDisposable {
+    internal sealed partial class __BCTakt_EventProvider : __BCTakt_Event, System.IDisposable {
         private System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
         private System.Collections.ArrayList m_aEventSinkHelpers;
         private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;

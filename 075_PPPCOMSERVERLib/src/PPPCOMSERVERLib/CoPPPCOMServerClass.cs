@@ -81,4 +81,7 @@ public class CoPPPCOMServerClass : ICoPPPCOMServer, CoPPPCOMServer, _ICoPPPCOMSe
     [System.Runtime.InteropServices.DispId(22)]
     [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
     public virtual extern void DeletePreAuthorization([System.Runtime.InteropServices.In] int reqProfile, [System.Runtime.InteropServices.In] int preAuthId, [System.Runtime.InteropServices.In] ref int selMerchantId, [System.Runtime.InteropServices.In] ref int selTermId, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out] ref int lRetVal, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] ref string extra);
+
+    [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+    public virtual extern event _ICoPPPCOMServerEvents_HandleEventEventHandler HandleEvent;
 }
