@@ -1,4 +1,4 @@
-// Stands in for ADODB.Stream (Microsoft ActiveX Data Objects, COM): a binary or text stream held in memory,
+// Stands in for ADODB.Stream (Microsoft ActiveX Data Objects, COM): a binary stream held in memory,
 // loaded from and saved to files.
 using System;
 using System.IO;
