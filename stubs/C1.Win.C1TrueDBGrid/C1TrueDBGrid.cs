@@ -626,7 +626,7 @@ namespace C1.Win.C1TrueDBGrid
                     e.Value = g.FormatCell(e.RowIndex, c, c.Property == null ? null : e.Value);
                     e.FormattingApplied = true;
                 }
-                var style = new Style();
+                var style = new Style { DefaultFont = () => e.CellStyle.Font ?? g.Font };
                 if (g.cellStyleAll != null) g.cellStyleAll.ApplyTo(e.CellStyle);
                 split.Style.ApplyTo(e.CellStyle);
                 d.Style.ApplyTo(e.CellStyle);
@@ -638,7 +638,7 @@ namespace C1.Win.C1TrueDBGrid
                 }
                 if (d.FetchStyle && g.FetchCellStyle != null)
                 {
-                    var cs = new Style();
+                    var cs = new Style { DefaultFont = () => e.CellStyle.Font ?? g.Font };
                     g.FetchCellStyle(g, new FetchCellStyleEventArgs(CellStyleFlag.AllCells, e.RowIndex, g.Columns.IndexOf(c), d, cs));
                     cs.ApplyTo(e.CellStyle);
                 }
@@ -837,6 +837,7 @@ namespace C1.Win.C1TrueDBGrid
                     if (c == null) continue;
                     var d = g.ShownDisplay(c);
                     var st = d.FooterStyle;
+                    Font stFont = st.Font;
                     var back = !st.BackColor.IsEmpty ? st.BackColor : !split.FooterStyle.BackColor.IsEmpty ? split.FooterStyle.BackColor : BackColor;
                     using (var b = new SolidBrush(back)) e.Graphics.FillRectangle(b, rect);
                     e.Graphics.DrawRectangle(SystemPens.ControlDark, rect);
@@ -844,7 +845,7 @@ namespace C1.Win.C1TrueDBGrid
                     var align = st.HorizontalAlignment != AlignHorzEnum.General ? st : d.Style;
                     using (var b = new SolidBrush(fore))
                     using (var sf = align.ToStringFormat())
-                        e.Graphics.DrawString(c.FooterText ?? "", st.Font ?? split.FooterStyle.Font ?? Font, b, Rectangle.Inflate(rect, -2, 0), sf);
+                        e.Graphics.DrawString(c.FooterText ?? "", stFont, b, Rectangle.Inflate(rect, -2, 0), sf);
                 }
             }
         }

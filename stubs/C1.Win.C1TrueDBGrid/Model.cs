@@ -38,7 +38,11 @@ namespace C1.Win.C1TrueDBGrid
         public Color BackColor { get; set; }
         public Color BackColor2 { get; set; }
         public Color ForeColor { get; set; }
-        public Font Font { get; set; }
+        private Font font;
+        internal Func<Font> DefaultFont;
+
+        /// <summary>The style's font; when none is set, the parent's or the grid's.</summary>
+        public Font Font { get { return font ?? (Parent != null ? Parent.Font : DefaultFont != null ? DefaultFont() : Control.DefaultFont); } set { font = value; } }
         public bool WrapText { get; set; }
         public StringTrimming Trimming { get; set; }
         public int Alpha { get; set; } = 255;
@@ -49,14 +53,14 @@ namespace C1.Win.C1TrueDBGrid
         public Padding Padding { get; set; }
         public Style Parent { get; set; }
         public GridBorders Borders { get; } = new GridBorders();
-        public void Reset() { HorizontalAlignment = AlignHorzEnum.General; VerticalAlignment = AlignVertEnum.Top; BackColor = ForeColor = Color.Empty; Font = null; WrapText = false; }
+        public void Reset() { HorizontalAlignment = AlignHorzEnum.General; VerticalAlignment = AlignVertEnum.Top; BackColor = ForeColor = Color.Empty; font = null; WrapText = false; }
 
         /// <summary>Puts the set values into a WinForms cell style.</summary>
         internal void ApplyTo(DataGridViewCellStyle s)
         {
             if (!BackColor.IsEmpty) s.BackColor = BackColor;
             if (!ForeColor.IsEmpty) s.ForeColor = ForeColor;
-            if (Font != null) s.Font = Font;
+            if (font != null) s.Font = font;
             if (WrapText) s.WrapMode = DataGridViewTriState.True;
             var a = ToAlignment(HorizontalAlignment, VerticalAlignment);
             if (a != DataGridViewContentAlignment.NotSet) s.Alignment = a;
@@ -223,7 +227,13 @@ namespace C1.Win.C1TrueDBGrid
         private bool visible = true, locked, button;
         internal Split Split;
 
-        internal C1DisplayColumn(Split split, C1DataColumn dataColumn) { Split = split; DataColumn = dataColumn; }
+        internal C1DisplayColumn(Split split, C1DataColumn dataColumn)
+        {
+            Split = split; DataColumn = dataColumn;
+            Func<Font> f = () => split != null && split.Grid != null ? split.Grid.Font : Control.DefaultFont;
+            Style.DefaultFont = HeadingStyle.DefaultFont = FooterStyle.DefaultFont = EditorStyle.DefaultFont = InactiveStyle.DefaultFont = SelectedStyle.DefaultFont = f;
+            if (split != null) { Style.DefaultFont = () => split.Style.Font; HeadingStyle.DefaultFont = () => split.HeadingStyle.Font; FooterStyle.DefaultFont = () => split.FooterStyle.Font; }
+        }
         public C1DataColumn DataColumn { get; private set; }
         public string Name { get { return DataColumn.Caption; } }
         public int Width { get { return width; } set { width = value; Changed(); } }
@@ -295,7 +305,12 @@ namespace C1.Win.C1TrueDBGrid
         private bool recordSelectors = true, extendRightColumn;
         internal C1TrueDBGrid Grid;
 
-        internal Split(C1TrueDBGrid grid) { Grid = grid; DisplayColumns = new C1DisplayColumnCollection(this); }
+        internal Split(C1TrueDBGrid grid)
+        {
+            Grid = grid; DisplayColumns = new C1DisplayColumnCollection(this);
+            Func<Font> f = () => Grid != null ? Grid.Font : Control.DefaultFont;
+            foreach (var s in new[] { Style, HeadingStyle, FooterStyle, CaptionStyle, EvenRowStyle, OddRowStyle, SelectedStyle, HighLightRowStyle, InactiveStyle, EditorStyle }) s.DefaultFont = f;
+        }
 
         internal C1DisplayColumn DisplayFor(C1DataColumn c)
         {
