@@ -15,7 +15,6 @@ namespace AxHosting
     {
         private readonly Guid clsid;
         private object instance;
-        private bool initializing;
         private bool sinkCreated;
 
         protected AxHost(string clsid)
@@ -29,19 +28,17 @@ namespace AxHosting
 
         void ISupportInitialize.BeginInit()
         {
-            initializing = true;
         }
 
         void ISupportInitialize.EndInit()
         {
-            initializing = false;
             CreateInstance();
         }
 
         protected override void OnHandleCreated(EventArgs e)
         {
             base.OnHandleCreated(e);
-            if (!initializing) CreateInstance();
+            CreateInstance();
         }
 
         protected override void Dispose(bool disposing)
@@ -110,7 +107,7 @@ namespace AxHosting
 
         protected static Color GetColorFromOleColor(uint color)
         {
-            return ColorTranslator.FromOle(unchecked((int)color));
+            return OleColor.ToColor(unchecked((int)color));
         }
 
         protected static uint GetOleColorFromColor(Color color)

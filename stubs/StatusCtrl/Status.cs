@@ -162,7 +162,7 @@ namespace StatusCtrl.Server
         {
             base.OnPaint(e);
             Graphics g = e.Graphics;
-            using (Brush mtBrush = new SolidBrush(ColorTranslator.FromOle(unchecked((int)MtBackColor))))
+            using (Brush mtBrush = new SolidBrush(AxHosting.OleColor.ToColor(unchecked((int)MtBackColor))))
                 g.FillRectangle(mtBrush, MtBounds);
             g.DrawRectangle(Pens.Gray, MtBounds);
             TextRenderer.DrawText(g, MtCaption, Font, MtBounds, ForeColor);
@@ -174,7 +174,7 @@ namespace StatusCtrl.Server
                     Rectangle labelBox, toothBox;
                     ToothBounds(row == 0, col, out labelBox, out toothBox);
                     Label label = LabelOf(teeth[col]);
-                    using (Brush b = new SolidBrush(ColorTranslator.FromOle(label.BackColor)))
+                    using (Brush b = new SolidBrush(AxHosting.OleColor.ToColor(label.BackColor)))
                         g.FillRectangle(b, labelBox);
                     g.DrawRectangle(Pens.Gray, labelBox);
                     TextRenderer.DrawText(g, label.Caption, Font, labelBox, ForeColor);
@@ -185,7 +185,7 @@ namespace StatusCtrl.Server
                     foreach (Mark mark in list)
                     {
                         Rectangle line = new Rectangle(toothBox.Left, y, toothBox.Width, Font.Height);
-                        TextRenderer.DrawText(g, mark.Name, Font, line, mark.Colour == 0 ? ForeColor : ColorTranslator.FromOle(mark.Colour));
+                        TextRenderer.DrawText(g, mark.Name, Font, line, mark.Colour == 0 ? ForeColor : AxHosting.OleColor.ToColor(mark.Colour));
                         y += Font.Height;
                     }
                 }
