@@ -20,6 +20,8 @@ namespace Infragistics.Win.UltraWinGrid
         UltraGridBase Owner { get; }
         void OnColumnChanged(UltraGridColumn column);
         void OnRowChanged(UltraGridRow row);
+        /// <summary>The list was reloaded: every row is new.</summary>
+        void OnListReset();
         bool FireBeforeCellUpdate(UltraGridCell cell, object newValue);
         void FireAfterCellUpdate(UltraGridCell cell);
     }
@@ -76,6 +78,7 @@ namespace Infragistics.Win.UltraWinGrid
         {
             rows = null;
             Version++;
+            if (e.ListChangedType == ListChangedType.Reset) { host.OnListReset(); return; }
             if (e.ListChangedType == ListChangedType.ItemChanged || e.ListChangedType == ListChangedType.ItemAdded)
             {
                 if (list != null && e.NewIndex >= 0 && e.NewIndex < list.Count)

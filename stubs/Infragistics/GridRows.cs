@@ -311,7 +311,10 @@ namespace Infragistics.Win.UltraWinGrid
                 }
                 Column.Property.SetValue(item, v);
                 var drv = item as DataRowView;
-                if (drv != null && drv.IsEdit && Row.Host.View == null) drv.EndEdit();
+                // A value set on a row other than the grid's current row is committed at once; the current row's
+                // edit is committed when the row changes or UpdateData is called.
+                var view = Row.Host.View;
+                if (drv != null && drv.IsEdit && (view == null || view.CurrentCell == null || view.CurrentCell.RowIndex != Row.Index)) drv.EndEdit();
             }
             else
             {

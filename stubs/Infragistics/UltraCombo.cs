@@ -29,6 +29,7 @@ namespace Infragistics.Win.UltraWinGrid
         UltraGridBase IGridHost.Owner { get { return null; } }
         void IGridHost.OnColumnChanged(UltraGridColumn column) { }
         void IGridHost.OnRowChanged(UltraGridRow row) { FireInitializeRow(row, true); }
+        void IGridHost.OnListReset() { foreach (var r in model.Rows) FireInitializeRow(r, true); }
         bool IGridHost.FireBeforeCellUpdate(UltraGridCell cell, object newValue) { return true; }
         void IGridHost.FireAfterCellUpdate(UltraGridCell cell) { }
 
