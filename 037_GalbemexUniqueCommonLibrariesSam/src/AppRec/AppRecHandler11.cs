@@ -742,6 +742,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             get { return MessageType.APPREC; }
         }
 
+        public void Validate()
+        {
+            // Validation is not available for this message type, as in AppRecHandler.
+            throw new NotSupportedException();
+        }
+
         public MessageVersion MessageVersion
         {
             get { return MessageVersion.v11; }

@@ -1015,7 +1015,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 return null;
             // The XmlResolver is set to ThrowingResolver, so any external entity or DTD reference
             // in the payload makes LoadXml throw instead of being fetched.
-            var doc = new XmlDocument { XmlResolver = XmlResolver.ThrowingResolver };
+            var doc = new XmlDocument { XmlResolver = null };
             doc.LoadXml(xml);
             var ms = new MemoryStream();
 

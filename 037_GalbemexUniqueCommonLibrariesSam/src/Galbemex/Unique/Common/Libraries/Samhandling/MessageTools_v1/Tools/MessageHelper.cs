@@ -2,9 +2,7 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.MessageCodes;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith;
-using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.Models;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
-using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Samarbeidsniva;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
 {

@@ -2,7 +2,6 @@ using System;
 using System.IO;
 using System.Text;
 using System.Text.RegularExpressions;
-using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlHelpers;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools
 {

@@ -1,0 +1,97 @@
+// Gap: MessageHandlerTargetingBase, the static value helpers the handlers call by that name or inherit through CommonHandler
+// (written from their calls: GetCSValue, GetCVValue, GetCVKodeverk, GetTS, GetTSValue, GetDateTime, GetNext ...).
+using System;
+using System.Collections;
+using System.Globalization;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Kith.XmlClasses;
+
+namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common
+{
+    public abstract class MessageHandlerTargetingBase
+    {
+        public static string GetCSValue(CS cs)
+        {
+            return cs == null ? null : cs.__V;
+        }
+
+        public static string GetCVValue(CV cv)
+        {
+            return cv == null ? null : cv.__V;
+        }
+
+        public static string GetCVKodeverk(CV cv)
+        {
+            return cv == null ? null : cv.__S;
+        }
+
+        public static string GetCVDN(CV cv)
+        {
+            return cv == null ? null : cv.__DN;
+        }
+
+        public static void GetCV(CV cv, out string value, out string kodeverk)
+        {
+            value = GetCVValue(cv);
+            kodeverk = GetCVKodeverk(cv);
+        }
+
+        /// <summary>A KITH TS value (xs:dateTime text) for the date, or null.</summary>
+        public static TS GetTS(DateTime? date)
+        {
+            if (date == null)
+                return null;
+            return new TS { __V = date.Value.ToString("yyyy-MM-ddTHH:mm:ss", CultureInfo.InvariantCulture) };
+        }
+
+        public static DateTime? GetTSValue(TS ts)
+        {
+            if (ts == null || string.IsNullOrEmpty(ts.__V))
+                return null;
+            return DateTime.Parse(ts.__V, CultureInfo.InvariantCulture);
+        }
+
+        /// <summary>The date to whole seconds, as KITH dateTime elements carry it.</summary>
+        public static DateTime GetDateTime(DateTime date)
+        {
+            return new DateTime(date.Year, date.Month, date.Day, date.Hour, date.Minute, date.Second, date.Kind);
+        }
+
+        /// <summary>The date as given, fractions of a second included.</summary>
+        public static DateTime GetDateTimeExact(DateTime date)
+        {
+            return date;
+        }
+
+        public static double? GetMOValue(MO mo)
+        {
+            return mo == null || !mo.__VSpecified ? (double?)null : mo.__V;
+        }
+
+        public static string GetMOUnit(MO mo)
+        {
+            return mo == null ? null : mo.__U;
+        }
+
+        public static double? GetPQValue(PQ pq, out string unit)
+        {
+            unit = pq == null ? null : pq.__U;
+            return pq == null || !pq.__VSpecified ? (double?)null : pq.__V;
+        }
+
+        /// <summary>
+        /// The next item of a list, or the default value at its end; the list is then read from the
+        /// start again.
+        /// </summary>
+        public static T GetNext<T>(ICollection collection, ref IEnumerator enumerator)
+        {
+            if (collection == null)
+                return default(T);
+            if (enumerator == null)
+                enumerator = collection.GetEnumerator();
+            if (enumerator.MoveNext())
+                return (T)enumerator.Current;
+            enumerator = null;
+            return default(T);
+        }
+    }
+}
