@@ -15,8 +15,10 @@ namespace DevExpress.XtraEditors
     public enum LabelAutoSizeMode { Default = 0, None, Horizontal, Vertical }
     public enum ImageLocation { Default = 0, TopCenter, TopLeft, TopRight, MiddleCenter, MiddleLeft, MiddleRight, BottomCenter, BottomLeft, BottomRight }
 
-    public class LabelControl : Label
+    public class LabelControl : Label, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         private LabelAutoSizeMode mode;
         public LabelAutoSizeMode AutoSizeMode { get { return mode; } set { mode = value; AutoSize = value == LabelAutoSizeMode.Default || value == LabelAutoSizeMode.Horizontal; } }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
@@ -35,8 +37,10 @@ namespace DevExpress.XtraEditors
     }
 
     /// <summary>A text box with a button that drops its popup control down below it.</summary>
-    public class PopupContainerEdit : UserControl
+    public class PopupContainerEdit : UserControl, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         private readonly TextBox box = new TextBox { ReadOnly = true, Dock = DockStyle.Fill, BackColor = SystemColors.Window };
         private readonly Button button = new Button { Dock = DockStyle.Right, Width = 20, Text = "▼", FlatStyle = FlatStyle.Flat };
         private ToolStripDropDown dropDown;

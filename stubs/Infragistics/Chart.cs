@@ -181,8 +181,10 @@ namespace Infragistics.UltraChart.Data.Series
 namespace Infragistics.Win.UltraWinChart
 {
     /// <summary>The chart control: draws its data source's numeric columns as grouped columns, one group per row.</summary>
-    public class UltraChart : Control, IChartComponent
+    public class UltraChart : Control, IChartComponent, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         private object dataSource;
         private ChartType chartType;
 

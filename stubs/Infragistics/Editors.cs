@@ -52,8 +52,10 @@ namespace Infragistics.Win.UltraWinScrollBar
 namespace Infragistics.Win.UltraWinEditors
 {
     /// <summary>Text editor: a WinForms TextBox.</summary>
-    public class UltraTextEditor : TextBox
+    public class UltraTextEditor : TextBox, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public Appearance Appearance { get; set; } = new Appearance();
         public new UIElementBorderStyle BorderStyle { get; set; }
         public bool UseAppStyling { get; set; }
@@ -71,8 +73,10 @@ namespace Infragistics.Win.UltraWinEditors
     }
 
     /// <summary>Date editor: a WinForms DateTimePicker whose Value may be null (unchecked).</summary>
-    public class UltraDateTimeEditor : DateTimePicker
+    public class UltraDateTimeEditor : DateTimePicker, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public UltraDateTimeEditor() { ShowCheckBox = false; Format = DateTimePickerFormat.Short; }
         public Appearance Appearance { get; set; } = new Appearance();
         public UIElementBorderStyle BorderStyle { get; set; }
@@ -100,8 +104,10 @@ namespace Infragistics.Win.UltraWinEditors
     }
 
     /// <summary>A set of option buttons; its items are value-list items, one radio button each.</summary>
-    public class UltraOptionSet : Panel
+    public class UltraOptionSet : Panel, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         private readonly ValueList list = new ValueList();
         private int checkedIndex = -1;
         private bool building;
@@ -161,16 +167,20 @@ namespace Infragistics.Win.UltraWinEditors
     }
 
     /// <summary>Check editor: a WinForms CheckBox.</summary>
-    public class UltraCheckEditor : CheckBox
+    public class UltraCheckEditor : CheckBox, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public Appearance Appearance { get; set; } = new Appearance();
         public bool UseAppStyling { get; set; }
         public bool UseOsThemes { get; set; }
     }
 
     /// <summary>Combo editor: a WinForms ComboBox whose items are value-list items.</summary>
-    public class UltraComboEditor : ComboBox
+    public class UltraComboEditor : ComboBox, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         private readonly ValueList list = new ValueList();
         public new ValueListItemsCollection Items { get { Sync(); return list.ValueListItems; } }
         public Appearance Appearance { get; set; } = new Appearance();

@@ -77,13 +77,13 @@ namespace Infragistics.Win.UltraWinToolTip
 namespace Infragistics.Win.UltraWinTree
 {
     /// <summary>Tree control of the Infragistics library (a WinForms TreeView); only the namespace is imported by the callers.</summary>
-    public class UltraTree : TreeView { }
+    public class UltraTree : TreeView, System.ComponentModel.ISupportInitialize { public void BeginInit() { } public void EndInit() { } }
 }
 
 namespace Infragistics.Win.UltraWinListView
 {
     /// <summary>List view of the Infragistics library (a WinForms ListView); only the namespace is imported by the callers.</summary>
-    public class UltraListView : ListView { }
+    public class UltraListView : ListView, System.ComponentModel.ISupportInitialize { public void BeginInit() { } public void EndInit() { } }
 }
 
 namespace Infragistics.UltraChart.Core.Layers

@@ -147,8 +147,10 @@ namespace Infragistics.Win.UltraWinExplorerBar
     public delegate void CancelableGroupEventHandler(object sender, CancelableGroupEventArgs e);
 
     /// <summary>The explorer bar: groups as tree nodes with their items below; mouse events of the tree are the bar's own.</summary>
-    public class UltraExplorerBar : UserControl
+    public class UltraExplorerBar : UserControl, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         private readonly TreeView tree = new TreeView { Dock = DockStyle.Fill, HideSelection = false, ShowLines = false, ShowPlusMinus = true, FullRowSelect = true };
         private readonly ControlUIElementBase element;
         private bool rebuilding;

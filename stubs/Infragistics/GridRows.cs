@@ -218,6 +218,8 @@ namespace Infragistics.Win.UltraWinGrid
         {
             var list = host.Model.List as IBindingList;
             if (list == null || !list.AllowNew) return null;
+            var owner = host.Owner;
+            if (owner != null && !owner.FireBeforeRowInsert(band)) return null;
             var item = list.AddNew();
             var e = item as IEditableObject;
             if (e != null) e.EndEdit();

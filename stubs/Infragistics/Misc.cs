@@ -7,8 +7,10 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.Misc
 {
-    public class UltraButton : Button
+    public class UltraButton : Button, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public Appearance Appearance { get; set; } = new Appearance();
         public Appearance HotTrackAppearance { get; set; } = new Appearance();
         public Appearance PressedAppearance { get; set; } = new Appearance();
@@ -21,35 +23,43 @@ namespace Infragistics.Win.Misc
         public bool ImageList2 { get; set; }
     }
 
-    public class UltraLabel : Label
+    public class UltraLabel : Label, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public Appearance Appearance { get; set; } = new Appearance();
         public Appearance HotTrackAppearance { get; set; } = new Appearance();
-        public new UIElementBorderStyle BorderStyleOuter { get; set; }
+        public UIElementBorderStyle BorderStyleOuter { get; set; }
         public UIElementBorderStyle BorderStyleInner { get; set; }
         public bool UseAppStyling { get; set; }
         public bool WrapText { get; set; } = true;
     }
 
-    public class UltraGroupBox : GroupBox
+    public class UltraGroupBox : GroupBox, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public Appearance Appearance { get; set; } = new Appearance();
         public Appearance HeaderAppearance { get; set; } = new Appearance();
         public bool UseAppStyling { get; set; }
     }
 
-    public class UltraPanel : Panel
+    public class UltraPanel : Panel, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public UltraPanel() { ClientArea = this; }
         public Control ClientArea { get; private set; }
         public Appearance Appearance { get; set; } = new Appearance();
     }
 
-    public class UltraExpandableGroupBoxPanel : Panel { }
+    public class UltraExpandableGroupBoxPanel : Panel, System.ComponentModel.ISupportInitialize { public void BeginInit() { } public void EndInit() { } }
 
     /// <summary>A group box whose panel shows or hides when it is expanded or collapsed (clicking its header toggles).</summary>
-    public class UltraExpandableGroupBox : GroupBox
+    public class UltraExpandableGroupBox : GroupBox, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         private bool expanded = true;
         private Size expandedSize;
         public UltraExpandableGroupBox() { Panel = new UltraExpandableGroupBoxPanel { Dock = DockStyle.Fill }; Controls.Add(Panel); }

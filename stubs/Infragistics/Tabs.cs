@@ -64,11 +64,13 @@ namespace Infragistics.Win.UltraWinTabControl
     }
 
     /// <summary>The page whose controls every tab of a strip shows.</summary>
-    public class UltraTabSharedControlsPage : Panel { }
+    public class UltraTabSharedControlsPage : Panel, System.ComponentModel.ISupportInitialize { public void BeginInit() { } public void EndInit() { } }
 
     /// <summary>A tab strip: the headers are a WinForms TabControl, the shared page fills the rest.</summary>
-    public class UltraTabStripControl : UserControl
+    public class UltraTabStripControl : UserControl, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         private readonly TabControl strip = new TabControl { Dock = DockStyle.Top, Height = 24 };
         private UltraTab selected;
         private bool syncing;

@@ -7,8 +7,10 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinGrid
 {
-    public class UltraCombo : ComboBox, IGridHost, IValueList
+    public class UltraCombo : ComboBox, IGridHost, IValueList, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         private readonly GridModel model;
         private readonly UltraGridLayout layout;
         private string displayMember = "", valueMember = "";
