@@ -6,6 +6,13 @@ namespace Rallavik.Online.OnlineBooking.Enums
 		/// OnlyFuture is 0, the default for an unset value.
 		/// </summary>
 		OnlyFuture,
-        PastAndFuture
+        PastAndFuture,
+        /// <summary>
+        /// Names the callers select with: bookings still to come (the default), active ones, and
+        /// ones that can still be changed online.
+        /// </summary>
+        Pending,
+        ActiveBookings,
+        AvailableBookings
     }
 }

@@ -7,6 +7,8 @@ namespace Rallavik.Online.OnlineBooking.Enums
     public enum ChannelType
     {
         Tcp,
-        Https
+        Https,
+        /// <summary>The standard channel of the service.</summary>
+        Standard
     }
 }

@@ -8,7 +8,7 @@ namespace Rallavik.Online.OnlineBooking.Model
     /// A patient of an on-premise database as the online booking sees it.
     /// </summary>
     [DataContract]
-    public class Patient
+    public class Patient : IEntity<int>
     {
         [DataMember(Order = 0)] public int Id { get; set; }
         [DataMember(Order = 1)] public PersonalIdentification PersonalNumber { get; set; }
@@ -29,6 +29,8 @@ namespace Rallavik.Online.OnlineBooking.Model
         [DataMember(Order = 16)] public int? ResponsibleClinicianId { get; set; }
         [DataMember(Order = 17)] public bool SMS { get; set; }
         [DataMember(Order = 18)] public DateTime? UpdatedOn { get; set; }
-        [DataMember(Order = 19)] public List<PatientGuardian> Guardians { get; set; } = new List<PatientGuardian>();
+        [DataMember(Order = 19)] public IEnumerable<PatientGuardian> Guardians { get; set; } = new List<PatientGuardian>();
+        /// <summary>The guardian's personal number as written in the form (Finland, Iceland).</summary>
+        [DataMember(Order = 20)] public string GuardianPersonalNumber { get; set; }
     }
 }

@@ -10,6 +10,16 @@ namespace Rallavik.Online.OnlineBooking.Model
     [DataContract]
     public class TimeSlot
     {
+        public TimeSlot()
+        {
+        }
+
+        public TimeSlot(DateTime start, DateTime end)
+        {
+            Start = start;
+            End = end;
+        }
+
         [DataMember(Order = 0)]
         public int ID { get; set; }
 

@@ -7,6 +7,8 @@ namespace Rallavik.Online.OnlineBooking.SocialInsuranceOffice
         /// </summary>
         Cancel = 0,
         Yes,
-        No
+        No,
+        /// <summary>No record message asked for.</summary>
+        None
     }
 }

@@ -3,6 +3,7 @@ using Rallavik.Online.OnlineBooking.Model;
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using Rallavik.Online.OnlineBooking.SocialInsuranceOffice.StatusView;
 
 // ReSharper disable once CheckNamespace
 namespace Rallavik.Online.OnlineBooking.SocialInsuranceOffice

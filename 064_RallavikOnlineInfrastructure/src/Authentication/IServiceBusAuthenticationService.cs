@@ -9,7 +9,7 @@ namespace Rallavik.Online.Infrastructure.Authentication
         /// Returns one URI and token pair for each address given, so callers can match each
         /// endpoint to its own token.
         /// </summary>
-        List<(Uri, string)> GetServiceBusAuthenticateServiceUriTokenPairs
+        List<(Uri ServiceBusAuthenticateServiceUri, string Token)> GetServiceBusAuthenticateServiceUriTokenPairs
             (IEnumerable<OnPremiseAddress> serviceUris);
     }
 }

@@ -22,6 +22,8 @@ namespace Rallavik.Online.Infrastructure.ServiceBus.Enums
     public enum ChannelType
     {
         Tcp,
-        Https
+        Https,
+        /// <summary>No channel asked for: Rallavik Online chooses.</summary>
+        None
     }
 }

@@ -1,4 +1,3 @@
-using Rallavik.Online.OnlineBooking.Backend.Sync.Helpers;
 using System.Security.Cryptography.X509Certificates;
 using System.Security.Cryptography;
 

@@ -6,7 +6,6 @@ using System.Threading;
 using Rallavik.Online.Infrastructure.Exceptions;
 using Rallavik.Online.Infrastructure.Logging;
 using Rallavik.Online.OnlineBooking.Backend.Data;
-using Rallavik.Online.OnlineBooking.Backend.Dto;
 using Rallavik.Online.OnlineBooking.Backend.Services;
 using Rallavik.Online.OnlineBooking.Model;
 using Dapper;

@@ -1,6 +1,8 @@
+using BELSAVEL.DesktopApplication.Configuration;
 using Rallavik.Online.Infrastructure.Logging;
 using Rallavik.Online.OnlineBooking.Backend.Business;
-using Rallavik.Online.OnlineBooking.Backend.Configuration;
+using Rallavik.Online.OnlineBooking.Backend.Handlers;
+using Rallavik.Online.OnlineBooking.Backend.Services;
 using Rallavik.Online.OnlineBooking.Model;
 using System;
 using System.Collections.Generic;
@@ -10,7 +12,7 @@ using System.Reflection;
 using System.Threading;
 using System.Collections.Concurrent;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Admin
+namespace Rallavik.Online.OnlineBooking.Backend.Schedulers
 {
     /// <summary>
     /// Runs a full sync timer and a fast timer that drains queued time-slot and database changes.
@@ -39,7 +41,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
         public SynchronizeScheduler(
             DatabaseCollectionHandler databaseServices, 
             IAccountService accountService, 
-            bool runOnce = false, uint monthsAheadToSync = 12, TimeSpan syncInterval = default(TimeSpan)) {
+            uint monthsAheadToSync = 12, bool runOnce = false, TimeSpan syncInterval = default(TimeSpan)) {
 
             if (databaseServices == null) {
                 throw new ArgumentNullException(nameof(databaseServices));
@@ -53,7 +55,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
 
             ((INotifyCollectionChanged)databaseServices.DatabaseCollection).CollectionChanged += DatabasesOnCollectionChanged;
             // Configuration changes lead to an immediate Sync for that database.
-            databaseServices.DatabaseChanged += Sync;
+            databaseServices.OnDatabaseChanged += Sync;
             
             // With runOnce no timers are made, and syncs happen only through SyncAll, Sync or the
             // events.
@@ -79,7 +81,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
                 if (_timeSlotChangeController.TryDequeue(out timeslot))
                 {
                     DataSynchronizer synchronizer;
-                    _dataSynchronizers.TryGetValue(timeslot.OpusDatabaseID, out synchronizer);
+                    _dataSynchronizers.TryGetValue(timeslot.RallavikDatabaseID, out synchronizer);
 
                     // A time slot for a database with no synchronizer is dropped.
                     synchronizer?.SyncFromTimeSlot(timeslot);
@@ -125,7 +127,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
             var currentDatabases = _databaseServices.DatabaseCollection;
             // Services without an ID map to Guid.Empty, which never has a synchronizer, so their
             // old synchronizers are removed.
-            var currentDatabaseIDs = currentDatabases.Select(ds => ds.OpusDatabaseID ?? default(Guid));
+            var currentDatabaseIDs = currentDatabases.Select(ds => ds.RallavikDatabaseID ?? default(Guid));
 
             // Remove obsolete databases
             foreach (var unused in _dataSynchronizers.Keys.Except(currentDatabaseIDs)) {
@@ -134,13 +136,13 @@ namespace Rallavik.Online.OnlineBooking.Backend.Admin
             }
 
             // Add new databases
-            foreach (var opusDatabaseService in currentDatabases.Where(ds => ds.OpusDatabaseID != null && !_dataSynchronizers.Keys.Contains(ds.OpusDatabaseID.Value))) {
+            foreach (var opusDatabaseService in currentDatabases.Where(ds => ds.RallavikDatabaseID != null && !_dataSynchronizers.Keys.Contains(ds.RallavikDatabaseID.Value))) {
                 Logger.Info($"Adding new database synchronizer: {opusDatabaseService}");
                 var dataSyncronizer = new DataSynchronizer(opusDatabaseService, _accountService, _monthsAheadToSync) {
                     ScheduleSync = true
                 };
-                if (opusDatabaseService.OpusDatabaseID != null) {
-                    _dataSynchronizers.Add(opusDatabaseService.OpusDatabaseID.Value, dataSyncronizer);
+                if (opusDatabaseService.RallavikDatabaseID != null) {
+                    _dataSynchronizers.Add(opusDatabaseService.RallavikDatabaseID.Value, dataSyncronizer);
                 }
             }
         }

@@ -1,9 +1,9 @@
+using BELSAVEL.DesktopApplication.Configuration;
 using System;
 using System.Security.Cryptography.X509Certificates;
 using Rallavik.Online.Infrastructure;
 using Rallavik.Online.Infrastructure.Authentication;
 using Rallavik.Online.Infrastructure.Azure.SAS;
-using Rallavik.Online.OnlineBooking.Backend.Configuration;
 using Rallavik.Online.OnlineBooking.Backend.ServiceProxies;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Authentication

@@ -60,7 +60,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Azure
 
             // Newly added databases get registered against the addresses already in use, without
             // restarting the host.
-            databaseCollectionHandler.DatabaseCollection.CollectionChanged += OnCollectionChanged;
+            ((System.Collections.Specialized.INotifyCollectionChanged)databaseCollectionHandler.DatabaseCollection).CollectionChanged += OnCollectionChanged;
         }
 
         private void OnCollectionChanged(object sender, NotifyCollectionChangedEventArgs notifyCollectionChangedEventArgs)
@@ -79,9 +79,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Azure
                     return;
                 }
 
-                // Throws if a new item has no OpusDatabaseID; the catch below turns that into a
+                // Throws if a new item has no RallavikDatabaseID; the catch below turns that into a
                 // warning.
-                var databaseIDs = notifyCollectionChangedEventArgs.NewItems.Cast<OpusDatabaseService>().Select(o => o.OpusDatabaseID.Value).ToList();
+                var databaseIDs = notifyCollectionChangedEventArgs.NewItems.Cast<RallavikDatabaseService>().Select(o => o.RallavikDatabaseID.Value).ToList();
 
                 if (!_onPremiseAddressService.RegisterDatabasesAtAddresses(databaseIDs, OnPremiseAddresses))
                 {
@@ -156,14 +156,14 @@ namespace Rallavik.Online.OnlineBooking.Backend.Azure
 
                 var databaseIDs =
                     _databaseCollectionHandler.DatabaseCollection
-                    .Where(d => d.OpusDatabaseID.HasValue
-                                && d.OpusDatabaseID.Value != Guid.Empty)
-                    .Select(d => d.OpusDatabaseID.Value)
+                    .Where(d => d.RallavikDatabaseID.HasValue
+                                && d.RallavikDatabaseID.Value != Guid.Empty)
+                    .Select(d => d.RallavikDatabaseID.Value)
                     .ToList();
                 Logger.Debug("Retriving onpremise addresses from online registration service...");
                 SyncStatus.UpdateStatus(SyncStatus.Component.Server, "Initializing backend server. Please wait...");
 
-                ChannelType channelType = UseHttpsChannels ? ChannelType.HttpsRelay : ChannelType.TcpRelay;
+                ChannelType channelType = UseHttpsChannels ? ChannelType.Https : ChannelType.Tcp;
                 var newOnPremiseAddresses = _onPremiseAddressService.RequestServiceBusEndpointAddressesForDesktopClient(databaseIDs, channelType);
 
                 // With no addresses the previous OnPremiseAddresses stay in place and no host is
@@ -228,7 +228,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Azure
 
         private void UpdateServicesOpusDatabaseReferences()
         {
-            OnlineBookingService.SetOpusDatabaseServices(_databaseCollectionHandler.DatabaseCollection);
+            OnlineBookingService.SetRallavikDatabaseServices(_databaseCollectionHandler.DatabaseCollection);
         }
 
         /// <summary>

@@ -1,3 +1,5 @@
+using Rallavik.Online.Infrastructure.Azure.SAS;
+using System.IdentityModel.Tokens;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -5,7 +7,6 @@ using System.ServiceModel;
 using System.ServiceModel.Channels;
 using System.Threading;
 using BELSAVEL.DesktopApplication.Configuration;
-using Microsoft.IdentityModel.Tokens;
 using Microsoft.ServiceBus;
 using Rallavik.Online.Infrastructure;
 using Rallavik.Online.Infrastructure.Authentication;

@@ -10,7 +10,6 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
     using Rallavik.Online.OnlineBooking.Backend.Dapper;
     using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
     using Rallavik.Online.OnlineBooking.Backend.Entities;
-    using Rallavik.Online.OnlineBooking.Backend.Extensions;
     using Rallavik.Online.OnlineBooking.Backend.Services;
     using Rallavik.Online.OnlineBooking.Enums;
     using Rallavik.Online.OnlineBooking.Helpers;

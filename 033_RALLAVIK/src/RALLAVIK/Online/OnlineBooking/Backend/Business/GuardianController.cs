@@ -5,7 +5,6 @@ using BELSAVEL.DesktopApplication;
 using Rallavik.Online.OnlineBooking.Backend.Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
 using Rallavik.Online.OnlineBooking.Model;
-using Rallavik.Online.OnlineBooking.Enums.Extensions;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business
 {

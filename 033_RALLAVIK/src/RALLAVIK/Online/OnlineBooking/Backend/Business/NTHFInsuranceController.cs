@@ -11,7 +11,6 @@ using Rallavik.Online.OnlineBooking.Backend.Services;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Model.DTO;
 using Rallavik.Online.OnlineBooking.Model.ToothInsurance;
-using Rallavik.Online.OnlineBooking.Model.Validation;
 using Rallavik.Online.OnlineBooking.Enums;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business

@@ -2,15 +2,10 @@ using Rallavik.Online.Infrastructure.Exceptions;
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using Rallavik.Online.OnlineBooking.Backend.DAC;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
 using Rallavik.Online.OnlineBooking.Model;
-using Rallavik.Online.OnlineBooking.Backend.Model;
-using Rallavik.Online.OnlineBooking.Backend.Model.Validation;
 using Rallavik.Online.OnlineBooking.Backend.Services;
-using Rallavik.Online.OnlineBooking.Backend.Mapping;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
-using Rallavik.Online.OnlineBooking.Dapper.Repositories;
 using Rallavik.Online.OnlineBooking.Backend.Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Data;
 using BELSAVEL.DesktopApplication;
@@ -18,10 +13,7 @@ using System.Data.SqlClient;
 using Rallavik.Online.OnlineBooking.Model.ToothInsurance;
 using Rallavik.Online.OnlineBooking.Model.Invoices;
 using Rallavik.Online.OnlineBooking.Model.DTO;
-using Rallavik.Online.OnlineBooking.PrintingService;
-using Rallavik.Online.OnlineBooking.Backend.DataMapper;
 using Rallavik.Online.OnlineBooking.Model.Journal;
-using Rallavik.Online.OnlineBooking.Backend.Entities.Insurance;
 using Rallavik.Online.OnlineBooking.Enums;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business

@@ -2,7 +2,7 @@ using Rallavik.Online.OnlineBooking.Backend.Authentication;
 using Rallavik.Online.OnlineBooking.Backend.Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
-using Rallavik.Online.OnlineBooking.Backend.Extensions.Dapper;
+using BELSAVEL.DesktopApplication;
 using Rallavik.Online.OnlineBooking.Model.PayEx;
 using System.Data.SqlClient;
 

@@ -2,7 +2,6 @@ using Dapper.FluentMap;
 using BELSAVEL.DesktopApplication;
 using Rallavik.Online.OnlineBooking.Backend.Data;
 using Rallavik.Online.OnlineBooking.Backend.Dapper;
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Mapping;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Model.Prescription;

@@ -1,6 +1,6 @@
 using System.Configuration;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Configuration
+namespace BELSAVEL.DesktopApplication.Configuration
 {
     /// <summary>
     /// Keyed by Thumbprint, so two entries with the same thumbprint count as one certificate.

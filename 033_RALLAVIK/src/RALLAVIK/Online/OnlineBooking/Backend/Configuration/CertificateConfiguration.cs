@@ -1,6 +1,6 @@
 using System.Configuration;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Configuration
+namespace BELSAVEL.DesktopApplication.Configuration
 {
     /// <summary>
     /// Stored inside ServiceConfigSection, which ConfigurationHandler marks for protection before

@@ -6,7 +6,7 @@ using System.Reflection;
 using System.Security.Cryptography;
 using System.Threading;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Configuration
+namespace BELSAVEL.DesktopApplication.Configuration
 {
     /// <summary>
     /// Raises ConfigurationChanged when the service configuration file is written, falling back to

@@ -4,7 +4,7 @@ using System.Configuration;
 using System.IO;
 using System.Reflection;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Configuration
+namespace BELSAVEL.DesktopApplication.Configuration
 {
     /// <summary>
     /// Opens the service's .config file, backing it up and writing a fresh one when the custom

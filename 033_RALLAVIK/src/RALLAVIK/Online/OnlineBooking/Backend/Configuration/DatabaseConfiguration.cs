@@ -2,7 +2,7 @@ using System;
 using System.Configuration;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Configuration
+namespace BELSAVEL.DesktopApplication.Configuration
 {
     /// <summary>
     /// One database entry, keyed by Id in DatabaseConfigurationCollection.

@@ -1,6 +1,6 @@
 using System.Configuration;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Configuration
+namespace BELSAVEL.DesktopApplication.Configuration
 {
    [ConfigurationCollection(typeof(DatabaseConfiguration), CollectionType = ConfigurationElementCollectionType.AddRemoveClearMap)]
     public class DatabaseConfigurationCollection : ConfigurationElementCollection

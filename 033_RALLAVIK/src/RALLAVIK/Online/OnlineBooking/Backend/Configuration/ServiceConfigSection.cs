@@ -1,6 +1,6 @@
 using System;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Configuration
+namespace BELSAVEL.DesktopApplication.Configuration
 {
     /// <summary>
     /// Root section holding the account, databases and certificates; ConfigurationHandler protects

@@ -20,7 +20,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
             Register<IClinicDAC, ClinicDAC>();
             Register<IClinicianDAC, ClinicianDAC>();
             Register<ITreatmentDAC, TreatmentDAC>();
-            Register<IOpusDatabaseDAC, OpusDatabaseDAC>();
+            Register<IRallavikDatabaseDAC, OpusDatabaseDAC>();
             Register<IDatabaseCompatibilityDAC, DatabaseCompatibilityDAC>();
         }
 
@@ -67,9 +67,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
             return (T)Activator.CreateInstance(_register[typeof(T)], args);
         }
 
-        internal static IOpusDatabaseDAC CreateOpusDatabaseDAC(ConnectionString connectionString)
+        internal static IRallavikDatabaseDAC CreateOpusDatabaseDAC(ConnectionString connectionString)
         {
-            return CreateInstance<IOpusDatabaseDAC>(connectionString);
+            return CreateInstance<IRallavikDatabaseDAC>(connectionString);
         }
     }
 }

@@ -1,4 +1,3 @@
-using Rallavik.Online.OnlineBooking.Utils;
 using System;
 using System.Collections.Generic;
 using System.Data;

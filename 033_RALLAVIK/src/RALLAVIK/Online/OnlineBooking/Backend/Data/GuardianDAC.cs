@@ -8,8 +8,6 @@ using System.Data.SqlClient;
 using Rallavik.Online.OnlineBooking.Backend.Crypto;
 using BookingCategory = Rallavik.Online.OnlineBooking.Model.BookingCategory;
 using TimeSlot = Rallavik.Online.OnlineBooking.Model.TimeSlot;
-using Rallavik.Online.BookingAPI.Contracts.CommonExtensions;
-using Rallavik.Online.Infrastructure.DapperFluentMapConvention;
 using static log4net.Appender.ColoredConsoleAppender;
 using Rallavik.Online.OnlineBooking.Enums;
 using System.Dynamic;

@@ -1,7 +1,6 @@
 using Rallavik.Online.OnlineBooking.Model;
 using System.Linq;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
-using Rallavik.Online.OnlineBooking.Backend.Data.Base;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Data
 {

@@ -1,5 +1,4 @@
 using System.Linq;
-using Rallavik.Online.OnlineBooking.Backend.Data.Base;
 using Rallavik.Online.OnlineBooking.Model;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Data

@@ -1,6 +1,5 @@
 using System.Collections.Generic;
 using System.Linq;
-using Rallavik.Online.OnlineBooking.Backend.Data.Base;
 using System.Data.Common;
 using System;
 using Dapper;

@@ -1,5 +1,3 @@
-using Rallavik.ArgumentPreconditionException;
-using Rallavik.Online.OnlineBooking.Backend.Data.Base;
 using Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
 using Rallavik.Online.OnlineBooking.Model;

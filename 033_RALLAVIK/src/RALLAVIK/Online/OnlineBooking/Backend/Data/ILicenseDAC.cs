@@ -1,4 +1,3 @@
-using Rallavik.Online.OnlineBooking.Backend.Data.Base;
 using Dapper;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Data

@@ -1,10 +1,8 @@
 using System;
 using Dapper;
 using System.Data.Common;
-using Rallavik.Online.OnlineBooking.Backend.Data.Base;
 using Rallavik.Online.OnlineBooking.Model;
 using System.Transactions;
-using Rallavik.ArgumentPreconditionException;
 using Rallavik.Online.OnlineBooking.Backend.Dapper;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Data

@@ -1,4 +1,3 @@
-using Rallavik.Online.OnlineBooking.Backend.Data.Base;
 using Rallavik.Online.OnlineBooking.Model;
 using System.Linq;
 

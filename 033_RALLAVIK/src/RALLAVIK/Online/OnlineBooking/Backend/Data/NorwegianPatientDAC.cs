@@ -1,5 +1,4 @@
 using Rallavik.Online.OnlineBooking.Model;
-using Rallavik.Online.OnlineBooking.Utils;
 using Rallavik.Online.OnlineBooking.Validation;
 using System;
 using System.Collections.Generic;

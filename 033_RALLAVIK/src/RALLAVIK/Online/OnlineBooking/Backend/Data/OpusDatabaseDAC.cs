@@ -13,11 +13,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
     /// Loads the practice database and its clinics, clinicians, treatments and API permissions in
     /// one round trip.
     /// </summary>
-    public sealed class OpusDatabaseDAC : BaseDAC, IOpusDatabaseDAC
+    public sealed class OpusDatabaseDAC : BaseDAC, IRallavikDatabaseDAC
     {
         public OpusDatabaseDAC(ConnectionString connectionString) : base(connectionString) { }
 
-        public OpusDatabase ReadComplete()
+        public RallavikDatabase ReadComplete()
         {
             // The batch returns six result sets in a fixed order: 0 application, 1 version, 2
             // clinics, 3 clinicians, 4 treatments, 5 permissions. The table indexes below depend
@@ -219,7 +219,7 @@ FROM BusinessAPIPermission");
                 treatmentQueue.Enqueue(treatment);
             }
 
-            OpusDatabase database = new OpusDatabase(databaseId)
+            RallavikDatabase database = new RallavikDatabase(databaseId)
             {
                 Version = version.ToString(),
                 Culture = culture
@@ -236,13 +236,13 @@ FROM BusinessAPIPermission");
         /// <summary>
         /// Reads only identity, name, culture and version, with no clinics or treatments.
         /// </summary>
-        public OpusDatabase ReadBarebone()
+        public RallavikDatabase ReadBarebone()
         {
             // Version is built in SQL as "Major.Minor.DBVer", for example 5, 2 and 140 give
             // "5.2.140".
             DataSet dataSet = base.ExecuteQuery(@"
 SELECT TOP 1 DB_NAME() AS Name
-           , DatabaseId as OpusDatabaseID
+           , DatabaseId as RallavikDatabaseID
            , DbCulture as Culture
            , (SELECT TOP 1 CAST(Major AS VARCHAR(3)) 
                            + '.'
@@ -256,9 +256,9 @@ SELECT TOP 1 DB_NAME() AS Name
 ");
             // Throws if Application is empty.
             var row = dataSet.Tables[0].Rows[0];
-            return new OpusDatabase
+            return new RallavikDatabase
             {
-                OpusDatabaseID = row.Field<Guid>("OpusDatabaseID"),
+                RallavikDatabaseID = row.Field<Guid>("OpusDatabaseID"),
                 Name = row.Field<string>("Name"),
                 Version = row.Field<string>("Version"),
                 Culture = row.Field<string>("Culture")

@@ -1,7 +1,7 @@
 using Rallavik.Online.OnlineBooking.Backend.Helpers;
 using System.Data.SqlClient;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Entities
+namespace BELSAVEL.DesktopApplication
 {
     /// <summary>
     /// Holds server, database and credentials and renders them in two different connection string

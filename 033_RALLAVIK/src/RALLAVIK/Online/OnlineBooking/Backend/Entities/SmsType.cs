@@ -1,4 +1,3 @@
-using Rallavik.Online.OnlineBooking.i18n;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Entities
 {

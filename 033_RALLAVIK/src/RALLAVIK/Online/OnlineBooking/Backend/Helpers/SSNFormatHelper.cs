@@ -14,12 +14,12 @@ namespace Rallavik.Online.OnlineBooking.Backend.Helpers
             switch (cultureString.ToLower())
             {
                 case "sv-se":
-                    return PersonalIdentificationFormat.SwedishSSN;
+                    return PersonalIdentificationFormat.Swedish;
                 case "nb-no":
-                    return PersonalIdentificationFormat.NorwegianSSN;
+                    return PersonalIdentificationFormat.Norwegian;
                 case "fi-fi":
                 case "sv-fi":
-                    return PersonalIdentificationFormat.FinishSSN;
+                    return PersonalIdentificationFormat.Finnish;
                 default:
                     return PersonalIdentificationFormat.None;
             }

@@ -1,12 +1,12 @@
+using System.Configuration.Install;
+using System.ServiceProcess;
 using System;
 using System.Collections;
-using System.Configuration.Install;
 using System.Diagnostics;
 using System.Management;
 using System.Reflection;
 using System.Runtime.ExceptionServices;
 using System.Security;
-using System.ServiceProcess;
 using Rallavik.Online.Infrastructure.Exceptions;
 using Rallavik.Online.Infrastructure.Logging;
 

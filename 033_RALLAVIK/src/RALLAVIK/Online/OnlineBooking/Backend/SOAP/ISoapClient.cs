@@ -1,9 +1,7 @@
-using Rallavik.Online.WebClients;
 using Rallavik.Online.OnlineBooking.Backend.Features.SocialInsuranceOffice.Contracts;
 using Rallavik.Online.OnlineBooking.Backend.Helpers;
 using System.Security.Cryptography.X509Certificates;
 using Rallavik.Online.OnlineBooking.SocialInsuranceOffice.Responses;
-using Rallavik.Online.OnlineBooking.Backend.Features.SocialInsuranceOffice.Converters;
 
 namespace Rallavik.Online.OnlineBooking.Backend.SOAP
 {

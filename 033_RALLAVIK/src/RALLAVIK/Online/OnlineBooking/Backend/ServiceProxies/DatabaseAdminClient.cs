@@ -24,11 +24,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.ServiceProxies
                 return _Logger;
             }
         }
-        public OpusDatabaseInformation[] Get(string password)
+        public RallavikDatabaseInformation[] Get(string password)
         {
             // The password travels as the escaped "id" query value; null is sent as an empty
             // value.
-            return Get<OpusDatabaseInformation[]>($"databaseadmin?id={Uri.EscapeDataString(password ?? string.Empty)}");
+            return Get<RallavikDatabaseInformation[]>($"databaseadmin?id={Uri.EscapeDataString(password ?? string.Empty)}");
         }
     }
 }

@@ -1,3 +1,4 @@
+using Rallavik.Online.OnlineBooking.Model.FHIR.HelseNorge;
 using System;
 using System.Linq;
 using System.Net;
@@ -11,7 +12,6 @@ using Hl7.Fhir.Serialization;
 using Rallavik.Online.Infrastructure.Api;
 using Rallavik.Online.Infrastructure.Exceptions;
 using Rallavik.Online.Infrastructure.Logging;
-using Rallavik.Online.OnlineBooking.Model.FHIR.HelseNorge;
 
 namespace Rallavik.Online.OnlineBooking.Backend.ServiceProxies
 {

@@ -89,31 +89,31 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
             }
         }
 
-        public OpusDatabase[] GetDatabases()
+        public RallavikDatabase[] GetDatabases()
         {
             EnsureTokenIsSet();
 
-            using (var appClient = new OpusDatabaseClient(_accountApplicationURL, _authenticator.Token))
+            using (var appClient = new RallavikDatabaseClient(_accountApplicationURL, _authenticator.Token))
             {
                 return appClient.GetAllDatabases();
             }
         }
 
-        public OpusDatabase GetDatabase(Guid opusDatabaseID)
+        public RallavikDatabase GetDatabase(Guid opusDatabaseID)
         {
             EnsureTokenIsSet();
 
-            using (var appClient = new OpusDatabaseClient(_accountApplicationURL, _authenticator.Token))
+            using (var appClient = new RallavikDatabaseClient(_accountApplicationURL, _authenticator.Token))
             {
                 return appClient.GetDatabase(opusDatabaseID);
             }
         }
 
-        public void AddDatabase(OpusDatabase opusDatabase)
+        public void AddDatabase(RallavikDatabase opusDatabase)
         {
             EnsureTokenIsSet();
 
-            using (var appClient = new OpusDatabaseClient(_accountApplicationURL, _authenticator.Token))
+            using (var appClient = new RallavikDatabaseClient(_accountApplicationURL, _authenticator.Token))
             {
                 appClient.AddDatabase(opusDatabase);
             }
@@ -123,17 +123,17 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         {
             EnsureTokenIsSet();
 
-            using (var appClient = new OpusDatabaseClient(_accountApplicationURL, _authenticator.Token))
+            using (var appClient = new RallavikDatabaseClient(_accountApplicationURL, _authenticator.Token))
             {
                 appClient.DeleteDatabase(opusDatabaseID);
             }
         }
 
-        public OpusDatabase UpdateDatabase(OpusDatabaseDiff opusDatabaseDiff)
+        public RallavikDatabase UpdateDatabase(RallavikDatabaseDiff opusDatabaseDiff)
         {
             EnsureTokenIsSet();
 
-            using (var appClient = new OpusDatabaseClient(_accountApplicationURL, _authenticator.Token))
+            using (var appClient = new RallavikDatabaseClient(_accountApplicationURL, _authenticator.Token))
             {
                 return appClient.UpdateDatabase(opusDatabaseDiff);
             }
@@ -143,25 +143,25 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         /// Fetches the server copy first and sends only the computed diff. Fields that match the
         /// stored entity are therefore not sent.
         /// </summary>
-        public OpusDatabase UpdateDatabase(OpusDatabase updatedOpusDatabase)
+        public RallavikDatabase UpdateDatabase(RallavikDatabase updatedOpusDatabase)
         {
             EnsureTokenIsSet();
 
-            using (var appClient = new OpusDatabaseClient(_accountApplicationURL, _authenticator.Token))
+            using (var appClient = new RallavikDatabaseClient(_accountApplicationURL, _authenticator.Token))
             {
-                var originalDatabaseEntity = appClient.GetDatabase(updatedOpusDatabase.OpusDatabaseID);
-                OpusDatabaseDiff opusDatabaseDiff = OpusDatabaseDiff.Compare(originalDatabaseEntity, updatedOpusDatabase, false);
+                var originalDatabaseEntity = appClient.GetDatabase(updatedOpusDatabase.RallavikDatabaseID);
+                RallavikDatabaseDiff opusDatabaseDiff = RallavikDatabaseDiff.Compare(originalDatabaseEntity, updatedOpusDatabase, false);
                 return appClient.UpdateDatabase(opusDatabaseDiff);
             }
         }
 
-        public byte[] GetOpusDatabaseRowVersion(Guid opusDatabaseID)
+        public byte[] GetRallavikDatabaseRowVersion(Guid opusDatabaseID)
         {
             EnsureTokenIsSet();
 
             using (var appClient = new RowVersionClient(_accountApplicationURL, _authenticator.Token))
             {
-                return appClient.GetOpusDatabaseRowVersion(opusDatabaseID);
+                return appClient.GetRallavikDatabaseRowVersion(opusDatabaseID);
             }
         }
 

@@ -1,3 +1,4 @@
+using Rallavik.Online.Infrastructure.Azure.SAS;
 using System;
 using System.Configuration;
 using BELSAVEL.DesktopApplication.Configuration;

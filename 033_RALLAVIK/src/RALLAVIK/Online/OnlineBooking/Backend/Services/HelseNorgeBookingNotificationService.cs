@@ -1,10 +1,10 @@
+using Rallavik.Online.OnlineBooking.Model.FHIR.HelseNorge;
 using System;
 using System.Threading.Tasks;
 using Rallavik.Online.Infrastructure.Api;
 using Rallavik.Online.OnlineBooking.Backend.Entities.Orm;
 using Rallavik.Online.OnlineBooking.Backend.Helpers.Fhir;
 using Rallavik.Online.OnlineBooking.Backend.ServiceProxies;
-using Rallavik.Online.OnlineBooking.Model.FHIR.HelseNorge;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Services
 {

@@ -5,10 +5,8 @@ using System.Runtime.Remoting.Contexts;
 using System.ServiceModel;
 using Rallavik.Online.Infrastructure;
 using Rallavik.Online.Infrastructure.Authentication;
-using Rallavik.Online.OnlineBooking.Backend.Services.Base;
 using Rallavik.Online.OnlineBooking.Enums;
 using Rallavik.Online.OnlineBooking.Model;
-using Rallavik.Online.OnlineBooking.Model.Util;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Services
 {

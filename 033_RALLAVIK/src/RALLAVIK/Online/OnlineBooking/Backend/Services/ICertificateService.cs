@@ -1,6 +1,4 @@
 using Rallavik.Online.OnlineBooking.Backend.Entities.Orm;
-using Rallavik.Online.OnlineBooking.Backend.Services.Base;
-using Rallavik.Online.OnlineBooking.Model.Util;
 using System.Collections.Generic;
 using System.ServiceModel;
 

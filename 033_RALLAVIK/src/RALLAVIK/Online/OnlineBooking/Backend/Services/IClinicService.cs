@@ -1,10 +1,8 @@
 using System.Collections.Generic;
 using System.ServiceModel;
-using Rallavik.Online.OnlineBooking.Backend.Services.Base;
 using Rallavik.Online.OnlineBooking.Enums;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Model.Orm;
-using Rallavik.Online.OnlineBooking.Model.Util;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Services
 {

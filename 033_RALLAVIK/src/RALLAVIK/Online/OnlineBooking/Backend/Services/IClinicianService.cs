@@ -1,7 +1,5 @@
 using System.ServiceModel;
-using Rallavik.Online.OnlineBooking.Backend.Services.Base;
 using Rallavik.Online.OnlineBooking.Model;
-using Rallavik.Online.OnlineBooking.Model.Util;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Services
 {

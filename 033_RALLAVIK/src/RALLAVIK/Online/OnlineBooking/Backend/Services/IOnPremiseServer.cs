@@ -1,5 +1,4 @@
 using Rallavik.Online.Infrastructure.Logging;
-using Rallavik.Online.Infrastructure.OpusCommunications.Partner;
 using System.ServiceModel;
 namespace Rallavik.Online.OnlineBooking.Backend.Services
 {

@@ -14,7 +14,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         void CreateAccount(Account account, String password);
         Account[] GetAccounts(string password);
         IEnumerable<CertificateAdminInfo> GetCertificates(string password);
-        OpusDatabaseInformation[] GetDatabases(string password);
+        RallavikDatabaseInformation[] GetDatabases(string password);
         Subdomain[] GetSubdomains(string password);
         void ActivateApiKey(Account account, string password);
         void DeactivateApiKey(Account account, string password);

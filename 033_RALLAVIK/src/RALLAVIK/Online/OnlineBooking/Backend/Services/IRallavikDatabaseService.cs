@@ -1,3 +1,4 @@
+using Clinician = Rallavik.Online.OnlineBooking.Model.Clinician;
 using BELSAVEL.DesktopApplication;
 using Rallavik.Online.Infrastructure;
 using Rallavik.Online.OnlineBooking.Backend.Data;

@@ -9,7 +9,6 @@ using Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Business;
 using Rallavik.Online.OnlineBooking.Backend.Data;
 using Rallavik.Online.OnlineBooking.Backend.Entities.Orm;
-using Rallavik.Online.OnlineBooking.Backend.Extensions;
 using Rallavik.Online.OnlineBooking.Backend.Features.SocialInsuranceOffice.Handlers;
 using Rallavik.Online.OnlineBooking.ServiceContracts;
 using Rallavik.Online.Infrastructure.Logging;
@@ -18,30 +17,22 @@ using Rallavik.Online.OnlineBooking.Backend.Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
 using Rallavik.Online.OnlineBooking.Commands;
 using Rallavik.Online.OnlineBooking.Commands.ArrivalRegistration;
-using Rallavik.Online.OnlineBooking.Commands.ArrivalRegistration.CheckInPatientForBooking;
-using Rallavik.Online.OnlineBooking.Commands.ArrivalRegistration.TodaysPatientAppointmentsByDateOfBirth;
 using Rallavik.Online.Infrastructure.Exceptions;
 using Rallavik.Online.OnlineBooking.Backend.SOAP;
-using Rallavik.Online.OnlineBooking.Commands.CancelNthfInsurance;
 using Rallavik.Online.OnlineBooking.Commands.Invoices;
-using Rallavik.Online.OnlineBooking.Commands.Invoices.GetExportableInvoicesForClinic;
 using Rallavik.Online.OnlineBooking.Commands.Evtafen;
-using Rallavik.Online.OnlineBooking.Commands.Evtafen.GetDetailedClinics;
-using Rallavik.Online.OnlineBooking.Commands.Evtafen.GetUnexportedInvoicesForClinic;
-using Rallavik.Online.OnlineBooking.Commands.RevokeJournalConsent;
 using Rallavik.Online.OnlineBooking.Commands.SocialInsuranceOffice;
-using Rallavik.Online.OnlineBooking.Commands.SocialInsuranceOffice.CheckPatient;
 using Request = Rallavik.Online.OnlineBooking.Commands.SocialInsuranceOffice.CheckPatient.Request;
 using Rallavik.Online.OnlineBooking.Enums;
 using Rallavik.Online.OnlineBooking.Features.Clinics.Settlements;
-using Rallavik.Online.OnlineBooking.Features.Clinics.Settlements.RegisterSettlementCqrs;
-using Rallavik.Online.OnlineBooking.Features.Clinics.Settlements.ViewSettlementCqrs;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Model.ArrivalRegistration;
 using Rallavik.Online.OnlineBooking.Model.Invoices;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Services
 {
+	using Patient = Rallavik.Online.OnlineBooking.Model.Patient;
+
 	[ServiceBehavior( Name = "OnlineBookingService", InstanceContextMode = InstanceContextMode.PerCall, IncludeExceptionDetailInFaults = IncludeExceptionDetailInFaults )]
 	public sealed class OnlineBookingService : IOnlineBookingService
 	{
@@ -366,9 +357,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
 			return new PatientDataResponse { PatientData = _databaseService.GetPatient( pRequest.PersonalIdentification ) };
 		}
 
-		public Patients.SearchPatients.Response Handle( Patients.SearchPatients.Request request )
+		public Commands.Patients.SearchPatients.Response Handle( Commands.Patients.SearchPatients.Request request )
 		{
-			return new Patients.SearchPatients.Response()
+			return new Commands.Patients.SearchPatients.Response()
 			{
 				Patients = _databaseService.SearchPatients( request.Ssn ),
 			};
@@ -817,9 +808,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
 			};
 		}
 
-		public Optin.GetOptinClinics.Result Handle( Optin.GetOptinClinics.Request request )
+		public Commands.Optin.GetOptinClinics.Result Handle( Commands.Optin.GetOptinClinics.Request request )
 		{
-			return new Optin.GetOptinClinics.Result
+			return new Commands.Optin.GetOptinClinics.Result
 			{
 				Clinics = _databaseService.GetOptinClinics(),
 			};
@@ -841,7 +832,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
 			var result = new ViewSettlementCqrs.Result();
 			Settlement settlement = _databaseService.ViewSettlement( request.Id, request.ClinicId );
 			settlement.DatabaseId = request.RallavikDatabaseID;
-			settlement.IsProcessed = settlement.Status != SettlementStatus.NOT_PROCESSED;
+			settlement.IsProcessed = settlement.Status != SettlementStatus.NotProcessed;
 
 			result.Settlement = settlement.ToSettlementDto();
 

@@ -1,3 +1,4 @@
+using Clinician = Rallavik.Online.OnlineBooking.Model.Clinician;
 using BELSAVEL.DesktopApplication;
 using log4net;
 using Rallavik.Online.Infrastructure;
@@ -6,7 +7,6 @@ using Rallavik.Online.Infrastructure.Utils.Date;
 using Rallavik.Online.OnlineBooking.Backend.Business;
 using Rallavik.Online.OnlineBooking.Backend.Data;
 using Rallavik.Online.OnlineBooking.Backend.Entities.Orm;
-using Rallavik.Online.OnlineBooking.Backend.Repositories;
 using Rallavik.Online.OnlineBooking.Enums;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Model.AppointmentBookings;
@@ -30,9 +30,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
 {
     /// <summary>
     /// Each method creates a new controller or service over the same connection string, so calls
-    /// share no state apart from the connection string and OpusDatabaseID.
+    /// share no state apart from the connection string and RallavikDatabaseID.
     /// </summary>
-    public class OpusDatabaseService : IOpusDatabaseService
+    public class RallavikDatabaseService : IRallavikDatabaseService
     {
         private readonly ConnectionString _connectionString;
 
@@ -40,7 +40,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         /// A null connection string is rejected here, so every later method can use
         /// _connectionString without checking it.
         /// </summary>
-        public OpusDatabaseService(ConnectionString connectionString) {
+        public RallavikDatabaseService(ConnectionString connectionString) {
             _connectionString = connectionString ?? throw new ArgumentNullException(nameof(connectionString));
         }
         public ConnectionString ConnectionString => _connectionString;
@@ -48,17 +48,17 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         public string DatabaseName => _connectionString.DatbaseName;
 
         /// <summary>
-        /// This property is not filled by the constructor. It is set only by GetOpusDatabaseID or
+        /// This property is not filled by the constructor. It is set only by GetRallavikDatabaseID or
         /// by a caller.
         /// </summary>
-        public Guid? OpusDatabaseID { get; set; }
+        public Guid? RallavikDatabaseID { get; set; }
 
 
         /// <summary>
         /// Returns null when the controller finds no database. Otherwise the Name is always
         /// overwritten with the database name from the connection string.
         /// </summary>
-        public OpusDatabase GetOpusDatabase()
+        public RallavikDatabase GetRallavikDatabase()
         {
             DatabaseController databaseController = new DatabaseController(_connectionString);
             var database = databaseController.GetComplete();
@@ -79,7 +79,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
             }
 
             DatabaseController databaseController = new DatabaseController(_connectionString);
-            OpusDatabase database = databaseController.GetBarebone();
+            RallavikDatabase database = databaseController.GetBarebone();
 
             IFreeBookingController freeBookingController=new FreeBookingController(_connectionString);
             return freeBookingController.GetFreeTimeSlots(database,clinician,fromDate,toDate);
@@ -92,12 +92,12 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         public IEnumerable<AvailableTimeslotBatch> GetClinicianTimeSlotsV2(Clinician clinician, DateTime fromDate, DateTime toDate) {
 
             DatabaseController databaseController = new DatabaseController(_connectionString);
-            OpusDatabase database = databaseController.GetBarebone();
+            RallavikDatabase database = databaseController.GetBarebone();
 
             AppointmentBookService appointmentBookService = new AppointmentBookService(_connectionString);
             // The database ID comes from the barebone database loaded just above, not from the
-            // cached OpusDatabaseID property.
-            GetAvailableTimesCriteria criteria = new GetAvailableTimesCriteria(database.OpusDatabaseID, fromDate, toDate, clinician.ClinicID, clinician.ID);
+            // cached RallavikDatabaseID property.
+            GetAvailableTimesCriteria criteria = new GetAvailableTimesCriteria(database.RallavikDatabaseID, fromDate, toDate, clinician.ClinicID, clinician.ID);
 
             return appointmentBookService.GetAvailableTimes(criteria);
         }
@@ -258,14 +258,14 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         }
 
         /// <summary>
-        /// As a side effect, this stores the fetched ID in OpusDatabaseID. Until this runs or a
+        /// As a side effect, this stores the fetched ID in RallavikDatabaseID. Until this runs or a
         /// caller sets it, the property stays null.
         /// </summary>
-        public Guid GetOpusDatabaseID()
+        public Guid GetRallavikDatabaseID()
         {
             DatabaseController databaseController = new DatabaseController(_connectionString);
-            var opusDbid = databaseController.GetOpusDatabaseID();
-            OpusDatabaseID = opusDbid;
+            var opusDbid = databaseController.GetRallavikDatabaseID();
+            RallavikDatabaseID = opusDbid;
             return opusDbid;
         }
 
@@ -296,7 +296,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         /// <summary>
         /// Filtered by clinic as well as patient. With no subscription filter given, None is used.
         /// </summary>
-        public IEnumerable<Invoice> GetUnexportedForPatient(PersonalIdentification patientId, int clinicId, SubscriptionFilter subscriptionFilter= SubscriptionFilter.None) {
+        public IEnumerable<Invoice> GetUnexportedForPatient(PersonalIdentification patientId, int clinicId, SubscriptionFilter subscriptionFilter= SubscriptionFilter.All) {
             InvoiceController invoiceController = new InvoiceController(_connectionString);
             return invoiceController.GetUnExportedForPatient(patientId, clinicId, subscriptionFilter);
         }
@@ -312,7 +312,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
             return invoiceController.UnpaidForAllPatients();
         }
 
-        public IEnumerable<InvoiceBatchItem> UnpaidForAllPatientsV2(SubscriptionFilter subscriptionFilter = SubscriptionFilter.None)
+        public IEnumerable<InvoiceBatchItem> UnpaidForAllPatientsV2(SubscriptionFilter subscriptionFilter = SubscriptionFilter.All)
         {
             InvoiceController invoiceController = new InvoiceController(_connectionString);
             return invoiceController.UnpaidForAllPatientsV2(subscriptionFilter);
@@ -436,12 +436,12 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         /// Returns full invoices. The V2 variant below returns batch items for the same date and
         /// filter.
         /// </summary>
-        public IEnumerable<Invoice> GetUnexportedInvoicesFromDate(DateTime fromDate, SubscriptionFilter subscriptionFilter = SubscriptionFilter.None) {
+        public IEnumerable<Invoice> GetUnexportedInvoicesFromDate(DateTime fromDate, SubscriptionFilter subscriptionFilter = SubscriptionFilter.All) {
             var invoiceController = new InvoiceController(_connectionString);
             return invoiceController.GetUnexportedInvoicesFromDate(fromDate, subscriptionFilter);
         }
 
-        public IEnumerable<InvoiceBatchItem> GetUnexportedInvoicesFromDateV2 (DateTime fromDate, SubscriptionFilter subscriptionFilter = SubscriptionFilter.None) {
+        public IEnumerable<InvoiceBatchItem> GetUnexportedInvoicesFromDateV2 (DateTime fromDate, SubscriptionFilter subscriptionFilter = SubscriptionFilter.All) {
             var invoiceController = new InvoiceController(_connectionString);
             return invoiceController.GetUnexportedInvoicesFromDateV2(fromDate, subscriptionFilter);
         }
@@ -486,7 +486,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
             return controller.GetClinicAccounts();
         }
 
-        public Version GetOpusDatabaseVersion() {
+        public Version GetRallavikDatabaseVersion() {
             SettingsController settingsController=new SettingsController(_connectionString);
            // Reads the version from the general settings, not from the barebone database string
            // used in UseLegacyTimeSlotSync.
@@ -648,14 +648,14 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
             return controller.ListBookings(criteria);
         }
 
-        public OpusCustomerInvoice GetSpecificOpusCustomerInvoice(int invoiceId) {
+        public RallavikCustomerInvoice GetSpecificRallavikCustomerInvoice(int invoiceId) {
             var invoiceController = new InvoiceController(_connectionString);
-            return invoiceController.GetSpecificOpusCustomerInvoice(invoiceId);
+            return invoiceController.GetSpecificRallavikCustomerInvoice(invoiceId);
         }
 
         public bool UseLegacyTimeSlotSync() {
             var databaseController = new DatabaseController(_connectionString);
-            OpusDatabase barebone = databaseController.GetBarebone();
+            RallavikDatabase barebone = databaseController.GetBarebone();
             //First we parse the OPUS version in order to see if it's SP is high enough for getting the new data.
             var opusDatabaseVersion = new System.Version(barebone.Version);
             // Only the Build component (the third number) of the stored version is compared, so

@@ -11,7 +11,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
     /// <summary>
     /// Service to administrate the rallavik web service.
     /// </summary>
-    public sealed class RallavikAdminService : IRallavikAdminService
+    public sealed class RallavikAdminService : IOpusAdminService
     {
         private readonly Uri _adminURL;
         /// <summary>

@@ -23,7 +23,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
         /// UnauthorizedAccessException when no security token can be obtained, even after a
         /// certificate lookup.
         /// </summary>
-        public List<(Uri BaseAddress, string Token)> GetServiceBusAuthenticateServiceUriTokenPairs(IEnumerable<OnPremiseAddress> serviceUris)
+        public List<(Uri ServiceBusAuthenticateServiceUri, string Token)> GetServiceBusAuthenticateServiceUriTokenPairs(IEnumerable<OnPremiseAddress> serviceUris)
         {
             // Must run before the client is built, because the client takes the token from
             // ClientAuthentication at construction time.

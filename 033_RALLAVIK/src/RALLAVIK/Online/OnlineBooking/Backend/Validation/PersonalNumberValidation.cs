@@ -1,6 +1,6 @@
 using System;
 
-namespace Rallavik.Online.OnlineBooking.Backend.Validation
+namespace Rallavik.Online.OnlineBooking.Validation
 {
     using System.Globalization;
     using System.Text.RegularExpressions;

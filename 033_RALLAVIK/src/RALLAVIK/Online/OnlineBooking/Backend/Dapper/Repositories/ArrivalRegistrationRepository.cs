@@ -15,7 +15,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
         /// Ids 227, 228, 229 and 238 always go to messageSettings, and the culture's ids go to
         /// registrationSettings.
         /// </summary>
-        public (List<Setting> messageSettings, List<Setting> registrationSettings) GetMessageSettings(string culture)
+        public (List<Setting> internalSettings, List<Setting> externalSettings) GetMessageSettings(string culture)
         {
             string messageSettingIds;
             // Any other culture, including null, gets the same ids as the message group, so

@@ -1,4 +1,3 @@
-using Rallavik.Online.OnlineBooking.Backend.Dapper.SqlFramework;
 using Rallavik.Online.OnlineBooking.Enums;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.Infrastructure.Exceptions;

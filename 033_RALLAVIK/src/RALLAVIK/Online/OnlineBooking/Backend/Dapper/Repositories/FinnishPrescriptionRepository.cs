@@ -1,6 +1,5 @@
 using System.Collections.Generic;
 
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Models;
 using Rallavik.Online.OnlineBooking.Model.Prescription;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories

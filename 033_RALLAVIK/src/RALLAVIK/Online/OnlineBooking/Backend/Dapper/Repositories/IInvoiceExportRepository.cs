@@ -5,7 +5,6 @@ using Rallavik.Online.OnlineBooking.Model.Invoices;
 using System.Transactions;
 using Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories.Base;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
 {

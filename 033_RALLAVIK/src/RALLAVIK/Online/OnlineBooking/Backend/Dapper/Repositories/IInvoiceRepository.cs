@@ -1,6 +1,5 @@
 using Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories.Base;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
 using Rallavik.Online.OnlineBooking.Enums;
 using Rallavik.Online.OnlineBooking.Model;
@@ -43,7 +42,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
         /// Same selection as the date-based GetNotExported but returns batch items; the
         /// subscription filter defaults to NotSet.
         /// </summary>
-        IEnumerable<InvoiceBatchItem> GetNotExportedV2(DateTime fromDate, SubscriptionFilter subscriptionFilter = SubscriptionFilter.NotSet);
+        IEnumerable<InvoiceBatchItem> GetNotExportedV2(DateTime fromDate, SubscriptionFilter subscriptionFilter = SubscriptionFilter.All);
 
         /// <summary>
         /// Returns the patient's invoices that are in the given status.
@@ -57,7 +56,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
         /// <summary>
         /// Batch-item form of UnpaidForAllPatients; the subscription filter defaults to NotSet.
         /// </summary>
-        IEnumerable<InvoiceBatchItem> UnpaidForAllPatientsV2(SubscriptionFilter subscriptionFilter = SubscriptionFilter.NotSet);
+        IEnumerable<InvoiceBatchItem> UnpaidForAllPatientsV2(SubscriptionFilter subscriptionFilter = SubscriptionFilter.All);
 
         /// <summary>
         /// Sets the invoice status and returns an int result from the update.

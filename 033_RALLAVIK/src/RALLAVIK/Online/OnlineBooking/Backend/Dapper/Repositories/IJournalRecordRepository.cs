@@ -2,7 +2,6 @@ using Rallavik.Online.OnlineBooking.Model.Journal;
 using System.Collections.Generic;
 using Dapper;
 using System.Data.Common;
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories.Base;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
 

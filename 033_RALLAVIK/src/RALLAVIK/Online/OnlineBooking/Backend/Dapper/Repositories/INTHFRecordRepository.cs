@@ -3,7 +3,6 @@ using Rallavik.Online.OnlineBooking.Model.Journal;
 using System.Collections.Generic;
 using System.Data.Common;
 using Dapper;
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories.Base;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories

@@ -1,11 +1,7 @@
 using System.Collections.Generic;
-using Rallavik.ArgumentPreconditionException;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
-using Rallavik.Online.OnlineBooking.Backend.Repositories;
-using Rallavik.Online.OnlineBooking.i18n;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Model.Mouth;
-using Rallavik.Online.OnlineBooking.Model.PatientOverview;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
 {

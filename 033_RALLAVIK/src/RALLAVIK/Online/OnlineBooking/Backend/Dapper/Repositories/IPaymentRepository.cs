@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
 using Rallavik.Online.OnlineBooking.Model.Invoices;
 using Dapper;
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories.Base;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories

@@ -3,7 +3,6 @@ using Rallavik.Online.OnlineBooking.Model;
 using Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
 using System.Data.Common;
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories.Base;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories

@@ -1,8 +1,5 @@
 using Dapper;
-using Rallavik.ArgumentPreconditionException;
-using Rallavik.Online.OnlineBooking.Backend.Bootstrap.Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
-using Rallavik.Online.OnlineBooking.Backend.Mappers;
 using Rallavik.Online.OnlineBooking.Model;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories

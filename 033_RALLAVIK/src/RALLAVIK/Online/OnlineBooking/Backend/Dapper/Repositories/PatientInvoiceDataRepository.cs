@@ -1,6 +1,4 @@
 using Dapper;
-using Rallavik.Online.Infrastructure.Interfaces;
-using Rallavik.Online.OnlineBooking.Backend.Repository;
 using Rallavik.Online.OnlineBooking.Model.Invoices;
 using System.Linq;
 

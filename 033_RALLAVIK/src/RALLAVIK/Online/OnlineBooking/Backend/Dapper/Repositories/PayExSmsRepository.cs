@@ -1,4 +1,3 @@
-using Rallavik.Online.OnlineBooking.Backend.Extensions.Dapper;
 using Rallavik.Online.OnlineBooking.Model.PayEx;
 using System.Linq;
 

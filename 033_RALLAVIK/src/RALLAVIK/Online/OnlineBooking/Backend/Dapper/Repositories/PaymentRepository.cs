@@ -1,4 +1,3 @@
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Models.Invoices;
 using Rallavik.Online.OnlineBooking.Model.Invoices;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
@@ -7,7 +6,6 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
 
     using log4net;
 
-    using Rallavik.Online.OnlineBooking.Backend.Dapper.Models;
 
     using Invoice = Rallavik.Online.OnlineBooking.Model.Invoices.Invoice;
     using Payment = Rallavik.Online.OnlineBooking.Model.Invoices.Payment;

@@ -1,6 +1,5 @@
 using System.Collections.Generic;
 
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Models;
 using Rallavik.Online.OnlineBooking.Model;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories

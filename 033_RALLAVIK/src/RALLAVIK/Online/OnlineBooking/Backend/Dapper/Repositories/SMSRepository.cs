@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Linq;
 using Rallavik.Online.Infrastructure.Exceptions;
 using Rallavik.Online.OnlineBooking.Backend.Crypto;
-using Rallavik.Online.OnlineBooking.Backend.Helper;
 using Rallavik.Online.OnlineBooking.Enums;
 using Rallavik.Online.OnlineBooking.Model;
 

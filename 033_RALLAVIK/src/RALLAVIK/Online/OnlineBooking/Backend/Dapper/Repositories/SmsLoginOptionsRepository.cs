@@ -2,7 +2,6 @@ using System.Linq;
 
 using log4net;
 
-using Rallavik.Online.OnlineBooking.Backend.Dapper.Models;
 using Rallavik.Online.OnlineBooking.Model;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories

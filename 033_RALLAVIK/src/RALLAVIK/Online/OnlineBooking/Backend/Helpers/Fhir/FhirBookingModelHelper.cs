@@ -1,3 +1,4 @@
+using Rallavik.Online.OnlineBooking.Model.FHIR.HelseNorge;
 using Rallavik.Online.Infrastructure.Utils.Date;
 using System;
 using System.Collections.Generic;
@@ -5,7 +6,6 @@ using System.Globalization;
 using Hl7.Fhir.Model;
 using Rallavik.Online.OnlineBooking.Backend.Entities;
 using Rallavik.Online.OnlineBooking.Backend.Entities.Orm;
-using Rallavik.Online.OnlineBooking.Model.FHIR.HelseNorge;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Helpers.Fhir
 {

@@ -100,7 +100,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Features.SocialInsuranceOffice.C
                 Owner = response.subscription.careproviderid,
                 Price = parsedPrice ? price : 0m,
                 ClinicNumber = parsedClinic ? clinicId : (int?)null,
-                Type = SubscriptionCreationType.Imported
+                Type = SubscriptionCreationType.New
             };
             // Each diagnosis string becomes its own SubscriptionDiagnosis entry.
             subscription.AddRange(

@@ -3,7 +3,7 @@ using Rallavik.Online.OnlineBooking.Backend.Entities.Orm;
 using Rallavik.Online.OnlineBooking.Backend.Features.SocialInsuranceOffice.Contracts;
 using Rallavik.Online.OnlineBooking.Backend.Services;
 using Rallavik.Online.OnlineBooking.Backend.SOAP;
-using Rallavik.Online.OnlineBooking.Commands.SocialInsuranceOffice.CheckPatient;
+using static Rallavik.Online.OnlineBooking.Commands.SocialInsuranceOffice.CheckPatient;
 using System.Net;
 using System.Security.Cryptography.X509Certificates;
 using Rallavik.i18n;

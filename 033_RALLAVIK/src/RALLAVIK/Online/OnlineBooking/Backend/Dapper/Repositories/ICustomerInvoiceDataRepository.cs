@@ -1,0 +1,8 @@
+using Rallavik.Online.OnlineBooking.Model.Invoices;
+
+namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
+{
+    public interface ICustomerInvoiceDataRepository : IRepository<CustomerInvoiceData, int>
+    {
+    }
+}
