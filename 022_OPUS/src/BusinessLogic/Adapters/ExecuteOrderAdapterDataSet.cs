@@ -6,9 +6,9 @@ namespace OPUS.BusinessLogic.Adapters
     /// <summary>
     /// Only ToData is overridden here, and it returns an empty data object with no fields copied.
     /// </summary>
-    internal class ExecuteOrderAdapter : AdapterBase<Entities.ExecuteOrder, DA.EF.ExecuteOrderModel.ExecuteOrder>
+    internal class ExecuteOrderAdapter : AdapterBase<BusinessLogic.Entities.ExecuteOrder, DA.EF.ExecuteOrderModel.ExecuteOrder>
     {
-        internal override DA.EF.ExecuteOrderModel.ExecuteOrder ToData(Entities.ExecuteOrder business)
+        internal override DA.EF.ExecuteOrderModel.ExecuteOrder ToData(BusinessLogic.Entities.ExecuteOrder business)
         {
             DA.EF.ExecuteOrderModel.ExecuteOrder ret = new DA.EF.ExecuteOrderModel.ExecuteOrder();
             return ret;
@@ -20,7 +20,7 @@ namespace OPUS.BusinessLogic.Adapters
     /// </summary>
     internal class JournalAdapter : AdapterBase<JournalRecord, DA.EF.ExecuteOrderModel.Journal>
     {
-        internal override Entities.JournalRecord ToBusiness(DA.EF.ExecuteOrderModel.Journal data)
+        internal override BusinessLogic.Entities.JournalRecord ToBusiness(DA.EF.ExecuteOrderModel.Journal data)
         {
 
             JournalRecord ret = new JournalRecord();

@@ -1,6 +1,7 @@
 using System.Collections.Generic;
 using System.Data;
 using OPUS.Data.Main;
+using static OPUS.BusinessLogic.DA.FacadeDB;
 
 namespace OPUS.BusinessLogic.Controllers
 {

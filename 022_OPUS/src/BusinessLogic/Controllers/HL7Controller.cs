@@ -2,7 +2,7 @@ using System;
 using System.Data;
 using OPUS.DataAccess.Main;
 using OPUS.General;
-using OPUS.BusinessLogic.Entities.HL7Message;
+using static OPUS.BusinessLogic.Entities.HL7Message;
 using OPUS.BusinessLogic.Entities;
 
 namespace OPUS.BusinessLogic.Controllers

@@ -16,7 +16,7 @@ namespace OPUS.BusinessLogic.Controllers
     /// </summary>
     public class MacroController: IDisposable
     {
-        private Entities db;
+        private DA.EF.Entities db;
         private Delegates.GuidDelegate callback;
 
         /// <summary>

@@ -23,10 +23,10 @@ namespace OPUS.BusinessLogic.DA
         }
 
         public static int ExecuteNonQuery(string commandText, SqlTransaction transaction = null, IEnumerable<SqlParameter> parameters = null,
-            string connectionString = null, int timeout = 30, CommandType commandType = CommandType.Text)
+            int timeout = 30, CommandType commandType = CommandType.Text)
         {
             int rows = 0;
-            Run(commandText, transaction, parameters, connectionString, timeout, commandType, cmd => rows = cmd.ExecuteNonQuery());
+            Run(commandText, transaction, parameters, null, timeout, commandType, cmd => rows = cmd.ExecuteNonQuery());
             return rows;
         }
 

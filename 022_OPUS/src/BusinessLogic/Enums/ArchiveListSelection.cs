@@ -1,7 +1,7 @@
 // Written from its callers: the members are those the code uses; the numbering follows first use.
 using System;
 
-namespace OPUS.Data.Main
+namespace OPUS.BusinessLogic.Enums
 {
     [Flags]
     public enum ArchiveListSelection

@@ -1,5 +1,6 @@
 using OPUS.BusinessLogic.DA.EF.ExecuteOrderModel;
 using OPUS.BusinessLogic.Entities;
+using Treatment = OPUS.BusinessLogic.DA.EF.ExecuteOrderModel.Treatment;
 
 namespace OPUS.BusinessLogic.Helpers
 {

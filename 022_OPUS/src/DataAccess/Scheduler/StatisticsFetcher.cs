@@ -1,5 +1,6 @@
 namespace OPUS.DataAccess.Scheduler
 {
+    using OPUS.BusinessLogic.Enums;
     using OPUS.Data.Scheduler;
     using OPUS.DataAccess.General;
     using System;

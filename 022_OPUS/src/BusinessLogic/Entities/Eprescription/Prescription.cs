@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using VibTypes = OPUS.BusinessLogic.Entities.Eprescription.Embedded;
 using OPUS.BusinessLogic.Entities.EprescriptionFi;
 using OPUS.BusinessLogic.Entities.Eprescription;
 

@@ -4,6 +4,7 @@ using System.Text;
 using System.Data;
 using log4net;
 using System.Data.SqlClient;
+using static OPUS.BusinessLogic.DA.FacadeDB;
 
 
 namespace OPUS.BusinessLogic.Controllers

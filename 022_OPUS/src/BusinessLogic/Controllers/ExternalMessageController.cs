@@ -1,0 +1,67 @@
+// Written from its callers (Facade.ExternalMessages, DialogueController, RemittanceController,
+// RemittanceResponse, FileController): stores and reads the attachments of the external messages
+// (remittances, responses, dialogues) in the file table, linked to the message's journal record.
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.Data.SqlClient;
+using System.Linq;
+using OPUS.BusinessLogic.DA;
+using OPUS.BusinessLogic.Entities;
+
+namespace OPUS.BusinessLogic.Controllers
+{
+    public class ExternalMessageController
+    {
+        /// <summary>
+        /// Saves the attachments as files of the message: stored ones keep their file, new ones are
+        /// converted from their content. Files linked to the record but no longer attached go.
+        /// </summary>
+        public List<FileData> SaveAttachements(ExternalMessage message, ObservableCollection<Attachements> listOfAttachements)
+        {
+            var fileController = new FileController();
+            message.Files = (listOfAttachements ?? new ObservableCollection<Attachements>())
+                .Select(a => a.FileGuid.HasValue ? fileController.GetFileData(a.FileGuid.Value) : a.ConvertToFileData())
+                .ToList();
+            return fileController.SaveFileDataToFileTable(message).ToList();
+        }
+
+        /// <summary>
+        /// Deletes the files linked to the journal record of a message.
+        /// </summary>
+        public void RemoveAttachments(int recordID)
+        {
+            foreach (FileData file in FacadeDB.FileManagement.GetFiles(recordID))
+            {
+                FacadeDB.FileManagement.DeleteFile(file, null);
+            }
+        }
+
+        /// <summary>
+        /// The message stored in the message central for a journal record; null when there is none.
+        /// </summary>
+        public ExternalMessage GetExternalMessage(int recordID)
+        {
+            var parameters = new List<SqlParameter> { new SqlParameter("@Record_ID", recordID) };
+            var ds = DatabaseFactory.ExecuteDataSet("SELECT TOP 1 * FROM MessageCentral WHERE Record_ID = @Record_ID", null, parameters);
+            if (ds.Tables[0].Rows.Count == 0)
+                return null;
+
+            var row = ds.Tables[0].Rows[0];
+            var message = new ExternalMessage();
+            message.Record_ID = recordID;
+            if (row.Table.Columns.Contains("MessageGUID"))
+                message.MessageGUID = (System.Guid)row["MessageGUID"];
+            if (row.Table.Columns.Contains("MessageBase64"))
+                message.MessageBase64 = row["MessageBase64"].ToString();
+            return message;
+        }
+
+        /// <summary>
+        /// The attachments carried in the KITH xml of a base64 encoded message.
+        /// </summary>
+        public ObservableCollection<Attachements> GetAttachmentsFromKITHXml(string messageBase64)
+        {
+            return RemittanceResponse.GetAttachmentsFromKITHXml(ExternalMessage.ConvertBase64ToXml(messageBase64));
+        }
+    }
+}

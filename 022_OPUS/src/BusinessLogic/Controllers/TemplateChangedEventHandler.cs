@@ -1,0 +1,7 @@
+// Written from its caller: the handler of CommunicationTemplateController.Changed.
+using System;
+
+namespace OPUS.BusinessLogic.Controllers
+{
+    public delegate void TemplateChangedEventHandler(object sender, EventArgs e);
+}

@@ -1,0 +1,11 @@
+// Written from its callers (RemittanceController): the remittance accessor of FacadeDB.
+namespace OPUS.BusinessLogic.DA
+{
+    public static partial class FacadeDB
+    {
+        public static ADO.RemittanceAccessor Remittance
+        {
+            get { return new ADO.RemittanceAccessor(); }
+        }
+    }
+}

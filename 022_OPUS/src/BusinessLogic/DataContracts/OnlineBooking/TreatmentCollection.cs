@@ -1,0 +1,19 @@
+// Written from its callers: an online booking data contract (IOnlineBooking, OnlineBookingController).
+namespace OPUS.BusinessLogic.DataContracts.OnlineBooking
+{
+    using System;
+    using System.Collections.Generic;
+    using System.Runtime.Serialization;
+
+    [DataContract]
+    public class TreatmentCollection
+    {
+        public TreatmentCollection()
+        {
+            this.Items = new List<Treatment>();
+        }
+
+        [DataMember]
+        public List<Treatment> Items { get; set; }
+    }
+}

@@ -1,0 +1,8 @@
+// Written from its callers: the screen that provides the communication templates (attached to a
+// CommunicationTemplateController through AttachCommunicationTemplateProviderEventArgs).
+namespace OPUS.BusinessLogic.Interfaces
+{
+    public interface ICommunicationTemplateProvider
+    {
+    }
+}
