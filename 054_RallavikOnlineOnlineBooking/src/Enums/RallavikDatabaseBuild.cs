@@ -19,6 +19,10 @@ namespace Rallavik.Online.OnlineBooking.Enums
 		Finland = 1 << 5,
 		Iceland = 1 << 6,
 		/// <summary>
+		/// Databases used for testing by Rallavik.
+		/// </summary>
+		RallavikTesting = 1 << 7,
+		/// <summary>
 		/// 0x7fff sets the low 15 bits, covering every flag defined here.
 		/// </summary>
 		General = 0x7fff

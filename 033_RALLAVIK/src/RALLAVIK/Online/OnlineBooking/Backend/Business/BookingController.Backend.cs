@@ -28,7 +28,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
     using System.Reflection.Emit;
     using Rallavik.Online.Infrastructure.Extensions;
 
-    public sealed class BookingController : BaseController
+    public sealed class BookingController : BaseController, IBookingController
     {
         private readonly TimeSlotChangeController _timeSlotChangeController;
 

@@ -6,7 +6,7 @@ using Rallavik.Online.OnlineBooking.Model;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business
 {
-    public sealed class BookingControllerDrabevik : BaseController
+    public sealed class BookingControllerDrabevik : BaseController, IBookingControllerDrabevik
     {
         public BookingControllerDrabevik(ConnectionString connectionString) : base(connectionString)
         {

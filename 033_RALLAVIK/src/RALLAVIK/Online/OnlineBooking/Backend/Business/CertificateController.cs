@@ -9,7 +9,7 @@ using Rallavik.Online.Infrastructure;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business
 {
-    public class CertificateController : BaseController
+    public class CertificateController : BaseController, ICertificateController
     {
         public CertificateController(ConnectionString testDatabaseConnection)
             : base(testDatabaseConnection)

@@ -10,7 +10,7 @@ using Rallavik.Online.OnlineBooking.Model;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business
 {
-    public sealed class FreeBookingController : BaseController
+    public sealed class FreeBookingController : BaseController, IFreeBookingController
     {
         public FreeBookingController(ConnectionString connectionString) : base(connectionString)
         {

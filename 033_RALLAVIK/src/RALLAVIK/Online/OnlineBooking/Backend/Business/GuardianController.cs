@@ -8,7 +8,7 @@ using Rallavik.Online.OnlineBooking.Model;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business
 {
-    public sealed class GuardianController : BaseController
+    public sealed class GuardianController : BaseController, IGuardianController
     {
         private string _currentCulture;
 

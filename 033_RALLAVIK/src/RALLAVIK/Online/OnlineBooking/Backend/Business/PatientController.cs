@@ -18,7 +18,7 @@ using Rallavik.Online.OnlineBooking.Validation;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business
 {
-    public class PatientController : BaseController
+    public class PatientController : BaseController, IPatientController
     {
         #region Constructors, Main methods
 

@@ -14,7 +14,7 @@ using OptionPayTransfer = Rallavik.Online.OnlineBooking.Model.Invoices.Transfer;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business
 {
-    public sealed class PaymentController : BaseController
+    public sealed class PaymentController : BaseController, IPaymentController
     {
         private string _currentCulture;
 

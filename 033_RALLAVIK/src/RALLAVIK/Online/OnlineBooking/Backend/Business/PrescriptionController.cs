@@ -12,7 +12,7 @@ using System.Linq;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Business
 {
-    public class PrescriptionController : BaseController
+    public class PrescriptionController : BaseController, IPrescriptionController
     {
         private string _currentCulture;
 

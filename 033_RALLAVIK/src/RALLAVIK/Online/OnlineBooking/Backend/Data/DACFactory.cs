@@ -20,7 +20,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
             Register<IClinicDAC, ClinicDAC>();
             Register<IClinicianDAC, ClinicianDAC>();
             Register<ITreatmentDAC, TreatmentDAC>();
-            Register<IRallavikDatabaseDAC, OpusDatabaseDAC>();
+            Register<IRallavikDatabaseDAC, RallavikDatabaseDAC>();
             Register<IDatabaseCompatibilityDAC, DatabaseCompatibilityDAC>();
         }
 
@@ -67,7 +67,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
             return (T)Activator.CreateInstance(_register[typeof(T)], args);
         }
 
-        internal static IRallavikDatabaseDAC CreateOpusDatabaseDAC(ConnectionString connectionString)
+        internal static IRallavikDatabaseDAC CreateRallavikDatabaseDAC(ConnectionString connectionString)
         {
             return CreateInstance<IRallavikDatabaseDAC>(connectionString);
         }

@@ -53,7 +53,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
             {
                 // Only the first row of Application is read; an empty table makes the indexer
                 // below throw, which is logged and rethrown.
-                var retValue = ExecuteQuery("SELECT TOP 1 [DBCulture] FROM [Application]", null, CommandType.Text);
+                var retValue = ExecuteQuery("SELECT TOP 1 [DBCulture] FROM [Application]", (SqlParameter)null, CommandType.Text);
                 // A NULL or non-string DBCulture yields null rather than an exception.
                 return retValue.Tables[0].Rows[0][0] as string;
             }
@@ -73,7 +73,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
         {
             try
             {
-                var retValue = ExecuteQuery("SELECT TOP 1 [DataBaseId] FROM [Application]", null, CommandType.Text);
+                var retValue = ExecuteQuery("SELECT TOP 1 [DataBaseId] FROM [Application]", (SqlParameter)null, CommandType.Text);
                 // The cast throws if DataBaseId is NULL, since DBNull cannot unbox to Guid.
                 return (Guid)retValue.Tables[0].Rows[0][0];
             }
@@ -93,7 +93,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
             try
             {
                 // The row with the highest DBGenerateID is taken as the current version.
-                var ds = ExecuteQuery(@"SELECT TOP 1 [Major],[Minor],[DBVer] FROM [DBGenerate] ORDER BY DBGenerateID DESC", null, CommandType.Text);
+                var ds = ExecuteQuery(@"SELECT TOP 1 [Major],[Minor],[DBVer] FROM [DBGenerate] ORDER BY DBGenerateID DESC", (SqlParameter)null, CommandType.Text);
                 // A null result gives the default Version 0.0; an empty table instead makes First
                 // throw.
                 if (ds == null)
@@ -115,7 +115,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
 
         public bool IsInternalDatabase()
         {
-            var rallavikInternalDBs = new[] { RallavikDatabaseBuild.RallavikInternal, RallavikDatabaseBuild.RallavikTesting };
+            var rallavikInternalDBs = new[] { RallavikDatabaseBuild.Internal, RallavikDatabaseBuild.RallavikTesting };
 
             // The build kind is read from DBLanguage, not DBCulture, and unboxed directly into the
             // enum.

@@ -13,9 +13,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Data
     /// Loads the practice database and its clinics, clinicians, treatments and API permissions in
     /// one round trip.
     /// </summary>
-    public sealed class OpusDatabaseDAC : BaseDAC, IRallavikDatabaseDAC
+    public sealed class RallavikDatabaseDAC : BaseDAC, IRallavikDatabaseDAC
     {
-        public OpusDatabaseDAC(ConnectionString connectionString) : base(connectionString) { }
+        public RallavikDatabaseDAC(ConnectionString connectionString) : base(connectionString) { }
 
         public RallavikDatabase ReadComplete()
         {

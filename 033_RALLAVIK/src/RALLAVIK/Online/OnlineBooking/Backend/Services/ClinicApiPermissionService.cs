@@ -101,8 +101,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
             databaseVersion = databaseCompatibilityDac.GetDatabaseVersion();
             // An update is needed if the major version is below the minimum, or if the build
             // number alone is below the configuration update build, whatever the major version.
-            return databaseVersion.Major < MinimumOpusDatabaseVersion.MinimumMajorVersion || 
-                   databaseVersion.Build < MinimumOpusDatabaseVersion.ClinicApiConfigurationUpdate;
+            return databaseVersion.Major < MinimumRallavikDatabaseVersion.MinimumMajorVersion || 
+                   databaseVersion.Build < MinimumRallavikDatabaseVersion.ClinicApiConfigurationUpdate;
         }
     }
 }

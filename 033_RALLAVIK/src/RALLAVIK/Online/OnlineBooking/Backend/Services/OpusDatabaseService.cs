@@ -663,7 +663,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
             // constructor throws if barebone.Version is null or is not a dotted numeric string
             // with two to four parts. It also throws if the barebone database is null, so no
             // fallback value is returned.
-            return opusDatabaseVersion.Build < MinimumOpusDatabaseVersion.LastSupportedFreeTimesSpDatabaseVersion;
+            return opusDatabaseVersion.Build < MinimumRallavikDatabaseVersion.LastSupportedFreeTimesSpDatabaseVersion;
         }
     }
 }
