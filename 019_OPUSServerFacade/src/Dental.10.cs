@@ -14,7 +14,7 @@ namespace OPUS.Server.Facade
     /// <summary>
     /// Contains a Dental category of methods in the server
     /// </summary>
-    public class Dental : Base
+    public partial class Dental : Base
     {
         /// <summary>
         /// Get all medicament

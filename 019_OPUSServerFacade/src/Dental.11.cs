@@ -2,7 +2,6 @@ using System;
 using System.Data;
 using System.Collections.Generic;
 using OPUS.DataAccess.Main;
-using OPUS.DataAccess.DBManager;
 using OPUS.Main;
 
 namespace OPUS.Server.Facade

@@ -4,7 +4,6 @@ using System.Data.SqlClient;
 using System.Collections.Generic;
 using System.Xml.Schema;
 
-using OPUS.DataAccess.DBManager;
 using OPUS.DataAccess.Dental;
 
 namespace OPUS.Server.Facade

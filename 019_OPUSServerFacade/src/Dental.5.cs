@@ -6,7 +6,6 @@ using System.Data;
 using OPUS.DataAccess.Dental.TandenV5;
 using System.Diagnostics;
 using OPUS.DataAccess.Dental;
-using OPUS.DataAccess.Dental.General;
 using OPUS.Main;
 using System.Data.SqlClient;
 

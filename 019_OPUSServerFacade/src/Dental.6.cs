@@ -6,8 +6,6 @@ using OPUS.Main;
 using OPUS.DataAccess.Main;
 using OPUS.DataAccess.Dental;
 using OPUS.DataAccess.Dental.TandenV6;
-using OPUS.DataAccess.AccountingDefinition;
-using DBManager;
 
 using System.Xml.Xsl;
 using System.Xml.XPath;
@@ -16,7 +14,6 @@ using System.Web.Services.Protocols;
 
 using System.Security.Cryptography;
 using System.Security.Cryptography.X509Certificates;
-using OPUS.DataAccess.Dental.Tandenv31;
 
 
 namespace OPUS.Server.Facade

@@ -4,11 +4,8 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 
-using Opus.Constants;
 using OPUS.DataAccess.Dental.TandenV2;
 
-using OPUS.DataAccess.DBManager.KrivDS;
-using OPUS.DataAccess.DBManager.dsRegionRemissTableAdapters;
 using OPUS.DataAccess.Dental;
 using OPUS.DataAccess.General;
 using OPUS.BusinessLogic;
@@ -22,8 +19,15 @@ namespace OPUS.Server.Facade
   /// per call and copies this instance's LoginInfo onto it before delegating. No state is kept
   /// between calls, so concurrent requests on one instance share nothing but LoginInfo.
   /// </summary>
-  public class Dental : Base
+  public partial class Dental : Base, IDisposable
   {
+    /// <summary>
+    /// The wrappers create the facade in a using block; it holds nothing but LoginInfo, so there is
+    /// nothing to release.
+    /// </summary>
+    public void Dispose()
+    {
+    }
 
     #region Update with procedures
     public void UpdateSeFkPatientActorRecordMessage_V2(int patientID, RecordMessageType recordMessageStartTreatment, RecordMessageType recordMessageHighCost)

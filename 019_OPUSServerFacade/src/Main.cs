@@ -5,19 +5,12 @@ using System.Linq;
 using OPUS.Main;
 using OPUS.BusinessLogic;
 using System.Data.SqlClient;
-using OPUS.General.OpusDelegates;
-using OPUS.Site.Common;
 using OPUS.General;
 using OPUS.DataAccess.Main;
-using OPUS.Messaging;
 using System.Windows.Forms;
 using System.Xml.Linq;
 using System.Collections;
-using OPUS.BusinessLogic.WebServices;
-using OPUS.Finance.Entities;
-using OPUS.ServiceManager.Client;
 using OPUS.BusinessLogic.Entities;
-using OPUS.BusinessLogic.QueueFilter;
 
 
 namespace OPUS.Server.Facade

@@ -4,9 +4,6 @@ using OPUS.DataAccess.Scheduler;
 using OPUS.General;
 using OPUS.Data;
 using OPUS.Data.Main;
-using OPUS.Data.Logging;
-using OPUS.DataAccess.Logging;
-using OPUS.DataAccess.StoredProcedure;
 using OPUS.Main;
 
 namespace OPUS.Server.Facade

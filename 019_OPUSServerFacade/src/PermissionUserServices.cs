@@ -2,10 +2,6 @@ using OPUS.DataAccess.Main;
 using OPUS.DataAccess.Scheduler;
 using OPUS.General;
 using OPUS.Data.Main;
-using OPUS.DataAccess.Logging;
-using OPUS.DataAccess.StoredProcedure;
-using OPUS.Data.Logging;
-using OPUS.Framework;
 
 namespace OPUS.Server.Facade
 {

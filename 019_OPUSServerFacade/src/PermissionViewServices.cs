@@ -5,11 +5,7 @@ using OPUS.Data.Main;
 using OPUS.Data;
 using OPUS.Data.Dental;
 using OPUS.DataAccess.Dental;
-using OPUS.Internal;
-using OPUS.DataAccess.Logging;
-using OPUS.Data.Logging;
 using OPUS.Data.Scheduler;
-using OPUS.DataAccess.StoredProcedure;
 using OPUS.Main;
 
 namespace OPUS.Server.Facade

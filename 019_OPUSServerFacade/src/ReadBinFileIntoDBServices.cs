@@ -3,8 +3,6 @@ using System.Data;
 using OPUS.DataAccess.Main;
 using OPUS.General;
 using OPUS.Data.Main;
-using OPUS.DataAccess.Logging;
-using OPUS.Data.Logging;
 
 
 namespace OPUS.Server.Facade

@@ -1,5 +1,4 @@
 using System;
-using OPUS.Data.Apointment;
 using OPUS.DataAccess.Scheduler;
 using System.Data;
 

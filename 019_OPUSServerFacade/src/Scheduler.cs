@@ -8,7 +8,6 @@ using OPUS.Data.Main;
 using OPUS.DataAccess.General;
 using OPUS.DataAccess.Scheduler;
 using System.Collections.Generic;
-using OPUS.Data.Optimus;
 
 namespace OPUS.Server.Facade
 {

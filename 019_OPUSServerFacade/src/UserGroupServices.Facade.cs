@@ -1,7 +1,6 @@
 using System;
 
 using OPUS.Data.Main;
-using OPUS.Data.Main.Service;
 using OPUS.DataAccess.Main;
 
 namespace OPUS.Server.Facade

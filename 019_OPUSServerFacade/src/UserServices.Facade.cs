@@ -2,7 +2,6 @@ using System.Data;
 using System.Data.SqlClient;
 
 using OPUS.Data.Main;
-using OPUS.Data.Main.Service;
 using OPUS.DataAccess.Main;
 
 namespace OPUS.Server.Facade

@@ -27,7 +27,6 @@ using OPUS.WebService;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.DataAccess.Dental;
 using OPUS.BusinessLogic.Entities;
-using OPUS.BusinessLogic.Entities.ESBup;
 using System.Diagnostics.CodeAnalysis;
 using OPUS.BusinessLogic.Helpers;
 using System.Runtime.CompilerServices;
@@ -532,6 +531,7 @@ namespace OPUS.Global
 
         public event RefreshDentalFormsEventHandler RefreshDentalForms;
 
+        public delegate void OpusPatientEventHandler(object sender, OpusActorEventArgs e);
         public event OpusPatientEventHandler OpenActor;
         public event OpusPatientEventHandler PatientCreated;
 

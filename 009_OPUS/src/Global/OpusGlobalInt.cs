@@ -1,6 +1,5 @@
 using System.Data.SqlClient;
 using OPUS.Data.Main;
-using OPUS.Data.Main.DSControlFillerTableAdapters;
 using OPUS;
 using System.Windows.Forms;
 using OPUS.WebService;

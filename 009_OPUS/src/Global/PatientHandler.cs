@@ -3,11 +3,8 @@ using System.ComponentModel;
 using System.Data;
 
 using FKT = OPUS.Data.Dental;
-using Opus.Core.DTO.Dental;
-using Opus.Core.DTO.Dental.Reports;
 using OPUS.Data.Main;
 using OPUS.BusinessLogic.Enums;
-using OPUS.BusinessLogic.Facade.Dental;
 
 namespace OPUS.Global
 {

@@ -12,12 +12,10 @@ using OPUS.DataAccess.Dental;
 using System.Security.Cryptography.X509Certificates;
 using System.ServiceModel;
 using OPUS.Main;
-using OPUS.DataAccess.BaseActor;
 using OPUS.Data;
 using OPUS.Data.Main;
 using System.Data.SqlClient;
 using OPUS.DataAccess;
-using OPUS.DataAccess.BaseJournal;
 using OPUS.DataAccess.Dental.TandenV5;
 using OPUS.Server.Facade;
 

@@ -12,13 +12,8 @@ using System.Data.SqlClient;
 using OPUS.DataAccess.Dental.TandenV8;
 using OPUS.Data;
 using OPUS.Main;
-using OPUS.Main.SystemEvent;
 using OPUS.Server.Facade;
-using OPUS.UIFramework.UIBusinessLogic;
 using OPUS.Data.Main;
-using OPUS.DataTransmission.OPUSPlugins.Dentaltvrplugin.Claims;
-using OPUS.DataAccess.Dental.Common;
-using OPUS.DataAccess.Dental.ResponseRecorder;
 
 namespace OPUS.WebService
 {

@@ -16,13 +16,9 @@ using System.Security.Cryptography.X509Certificates;
 
 using OPUS.Data.Main;
 using OPUS.Main;
-using OPUS.Resolvers.Contract;
 
 using OPUS.Server;
-using OPUS.Server.Business;
-using OPUS.Server.Service;
 using OPUS.Server.Facade;
-using OPUS.Server.DataAccess;
 
 using File = OPUS.Data.Main.File;
 using OpusMD = OPUS.Data.Main.Dental;
@@ -36,13 +32,12 @@ namespace OPUS.WebService
 	/// this request's LoginInfo onto it and disposes it when the call returns, so no facade state
 	/// carries over between calls.
 	/// </summary>
-	public class DentalWebService: BaseServer
+	public partial class DentalWebService: BaseServer
 	{
 		/// <summary>
-		/// Read for the active user and active business. Nothing in this class assigns it, so any
-		/// method that dereferences it depends on it being set before the call.
+		/// Read for the active user and active business.
 		/// </summary>
-		OPUS.Global.OpusGlobal _opusGlb;
+		OPUS.Global.OpusGlobal _opusGlb = OPUS.Global.OpusGlobal.Instance();
 
 		#region TANDEN
 

@@ -6,7 +6,6 @@ using System.Data.SqlClient;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;
-using OPUS.Resources;
 using OPUS.Server.Facade;
 using System.Security.Cryptography.X509Certificates;
 

@@ -14,7 +14,7 @@ using OPUS.Main;
 
 namespace OPUS.WebService
 {
-    public class DentalWebService : BaseServer
+    public partial class DentalWebService : BaseServer
     {
         public int GetToothCountLowerJaw(int PID)
         {

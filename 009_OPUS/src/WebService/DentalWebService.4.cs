@@ -13,10 +13,7 @@ using System.Data.SqlClient;
 using OPUS.Global;
 using OPUS.Main;
 using OPUS.Data.Main;
-using OPUS.Server.Facade.Main;
 using System.Transactions;
-using OPUS.Data.Main.OpusDB;
-using OPUS.BusinessLogicInterface.Main;
 
 
 namespace OPUS.WebService

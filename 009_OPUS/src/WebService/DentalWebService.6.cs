@@ -17,7 +17,7 @@ namespace OPUS.WebService
     /// Every method builds a new Dental facade per call and copies the current session onto it, so
     /// a login change between calls is seen by the next call.
     /// </summary>
-    public class DentalWebService : BaseServer
+    public partial class DentalWebService : BaseServer
     {
         public System.Data.DataSet GetPaymentSpecificationByRequestID(System.Guid requestID)
         {

@@ -2,11 +2,9 @@ using System.Security;
 using System.Data;
 
 using OPUS.General;
-using OPUS.Data.Internal;
 using OPUS.Server.Facade;
 using OPUS.Global;
 using OPUS.Data.Main;
-using OPUS.Server.Facade.DataAccess.Internal;
 
 namespace OPUS.WebService
 {

@@ -10,21 +10,18 @@ using System.Security.Cryptography;
 using OPUS.Server;
 using OPUS.BusinessLogic;
 using OPUS.Data.Main;
-using OPUS.Data.User;
 using OPUS.DataAccess;
 using OPUS.Global;
 using OPUS.DataAccess.Dental.TandenV5;
 using System.Xml.Schema;
 using OPUS.DataAccess.Dental;
-using OPUS.Common.Encryption;
 using OPUS.Main;
-using Encryption;
 using OPUS.Server.Facade;
 using Base = OPUS.Server.Facade.Base;
 
 namespace OPUS.WebService
 {
-	public partial class DentalWebService : OPUS.Server.BaseServer
+	public partial class DentalWebService : OPUS.WebService.BaseServer
 	{
 
 
