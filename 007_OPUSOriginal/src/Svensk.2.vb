@@ -7,7 +7,6 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Public Module Svensk
 	
-	Public GlbsJrVisning As String
 	
 	Function SlutBehOK(ByVal TVRSlutR As Boolean, Optional ByRef iType As Short = 0) As Boolean
 		Dim RsJournal As ADODB.Recordset

@@ -6,7 +6,7 @@ Imports OPUS.Original
 Imports ADODB
 Imports RALLAVIK.UI.General.UserMessage
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Public Module ACCESS ''''''' Module for Database functions.
 
 	Private Enum DBConvBinaryType

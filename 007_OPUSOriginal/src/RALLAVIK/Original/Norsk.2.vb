@@ -12,7 +12,7 @@ Imports RALLAVIK.Original.Components
 Imports RALLAVIK.Kassa
 Imports Rallavik.ERecept
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
     Partial Public Module Norsk
 
         ''' <summary>
@@ -20,7 +20,7 @@ Namespace Global.RALLAVIK.Original
         ''' positive FaktID fills it from the invoice's lines, and a negative one returns an empty
         ''' report. PrintRpt also exports and prints the form.
         ''' </summary>
-        Public Function SkrivNoSamleregning15(ByVal FaktID As Int64, ByVal PrintRpt As Boolean, ByVal _InsuranceSystem As RallavikNInsuranceSystem, Optional ByVal TOCnode As String = "") As DataDynamics.ActiveReports.ActiveReport
+        Public Function SkrivNoSamleregning15(ByVal FaktID As Int64, ByVal PrintRpt As Boolean, ByVal _InsuranceSystem As OpusNInsuranceSystem, Optional ByVal TOCnode As String = "") As DataDynamics.ActiveReports.ActiveReport
             On Error GoTo Err_
             Dim datTmp As ADODB.Recordset
             Dim datJournal As ADODB.Recordset

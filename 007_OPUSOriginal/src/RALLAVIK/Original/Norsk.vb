@@ -12,7 +12,7 @@ Imports System.Web
 Imports RALLAVIK.UI.General
 Imports DataDynamics.ActiveReports
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Module Norsk
 
 	''' <summary>

@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 
     '''<summary>
     '''  A strongly-typed resource class, for looking up localized strings, etc.

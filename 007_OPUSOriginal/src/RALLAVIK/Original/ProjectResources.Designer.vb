@@ -4,7 +4,7 @@ Option Explicit On
 Imports OPUS.Original
 Imports System
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 
     Partial Public Class ProjectResources
 

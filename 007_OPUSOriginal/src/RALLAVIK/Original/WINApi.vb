@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
     ''' <summary>
     ''' Many handles here are declared as 32-bit Integer, so they hold a handle only when the
     ''' process runs as 32-bit. A plain Declare without Auto marshals strings as ANSI, which matches

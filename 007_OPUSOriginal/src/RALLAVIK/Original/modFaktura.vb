@@ -5,7 +5,7 @@ Imports RALLAVIK.GalbemexLink
 Imports RALLAVIK.UI.General
 Imports System.Linq
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Module modFaktura
     Public prnFaktId As Integer
     Public DelFakturaType As Short

@@ -6,7 +6,7 @@ Imports ADODB
 Imports RALLAVIK.UI.General
 Imports RALLAVIK.Original
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Module mod_Print
 	''' <summary>
 	''' Only 2019 selects the 2019 layout. Any other value prints the 2011 layout.
