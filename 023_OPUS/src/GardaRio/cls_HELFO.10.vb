@@ -10,7 +10,7 @@ Imports Galbemex.Unique.Common.Libraries.Error.MessageTools_v1.Errormessages.Err
 Imports ADODB
 Imports System.Windows.Forms
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
     ''' <summary>
     ''' Builds one claim for invoice FaktID. It sums each line's Hon into a bucket per Regningtype,

@@ -5,7 +5,7 @@ Imports Opus.Print.PrintModule
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 
-Namespace GardaRio
+Namespace GalbemexLink
     Partial Public Class cls_HELFO
 
 #Region "Print samleregning"

@@ -2,7 +2,7 @@ Imports Rallavik.BusinessLogic
 Imports ADODB
 Imports System.Windows.Forms
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
 

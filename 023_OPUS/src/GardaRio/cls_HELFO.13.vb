@@ -1,6 +1,6 @@
 Imports ADODB
 
-Namespace GardaRio
+Namespace GalbemexLink
 
     Partial Public Class cls_HELFO
 

@@ -1,6 +1,6 @@
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

@@ -8,7 +8,7 @@ Imports ActiveReports.Document
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Enums
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

@@ -11,7 +11,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 Imports Galbemex.Samhandling.KomClient.ClientCore
 Imports Galbemex.Unique.Common.Libraries.Samhandling
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
 #Region "Samleregning"

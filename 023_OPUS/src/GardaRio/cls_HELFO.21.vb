@@ -6,7 +6,7 @@ Imports OPUS.UI.General
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Common
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

@@ -11,7 +11,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling
 Imports OPUS.Types
 Imports OPUS.UI.General
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

@@ -5,7 +5,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Be
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common
 Imports OPUS.UI.General
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 	''' <summary>
 	''' Builds the claim for the settlement linked to journal row jrID into BehandlerKrav and

@@ -5,7 +5,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Libraries.D
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.xsdCommon
 Imports OpusLoader = Galbemex.Unique.Opus.Client.Libraries.ClientsideLoader_v1
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 #Region "Funksjoner for sending av xml melding"
   ''' ---------------- trygdeskjema is18 ny 2018--------------------

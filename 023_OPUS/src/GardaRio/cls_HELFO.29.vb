@@ -14,7 +14,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Be
 Imports ADODB
 Imports OPUS.Core.BusinessLogic
 
-Namespace GardaRio
+Namespace GalbemexLink
     Partial Public Class cls_HELFO
 
         ''' <summary>

@@ -5,7 +5,7 @@ Imports ADODB
 Imports Opus.Core
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 Imports OPUS.BusinessLogic
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

@@ -3,7 +3,7 @@ Imports OPUS.UI.General
 Imports OPUS.UI.General.Language
 Imports OPUS.UI.General.Language.UI
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
     ''' <summary>
     ''' Adds one claim for the settlement that journal line jrID belongs to, and returns the same

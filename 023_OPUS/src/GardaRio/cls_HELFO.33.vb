@@ -10,7 +10,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Be
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Viderehenvisning
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

@@ -7,7 +7,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.MultiTransp
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Common.Types
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
 #Region " 233 Trygdeskjema opus 5"

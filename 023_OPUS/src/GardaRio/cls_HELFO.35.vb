@@ -6,7 +6,7 @@ Imports OPUS.UI.General
 Imports OPUS.UI.General.My.Resources
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
 #Region " Skriv TrygdSkjema 2.5 "

@@ -1,7 +1,7 @@
 Imports Galbemex.Unique.Common.Libraries.Samhandling
 Imports OPUS.BusinessLogic.Helpers
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
 

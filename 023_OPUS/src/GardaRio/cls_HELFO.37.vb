@@ -6,7 +6,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Ms
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Interface
 Imports OPUS.UI.General
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     Private Function CreateMsgHead(_KravType As String) As MsgHeadHandler

@@ -2,7 +2,7 @@ Imports OPUS.UI.GUI
 Imports OPUS.UI
 
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
     ''' <summary>
     ''' A new GUID is made for each instance when it is created.

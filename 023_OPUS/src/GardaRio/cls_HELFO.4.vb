@@ -1,7 +1,7 @@
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
     ''' <summary>
     ''' Builds the claim for one invoice (FaktID). It adds up the fee (Hon) of every journal row on

@@ -16,7 +16,7 @@ Imports OPUS.UI.Metadata
 Imports OPUS.UI.General
 Imports BusinessKonst = Opus.Kernel.Constants
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

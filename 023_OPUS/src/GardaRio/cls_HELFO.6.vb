@@ -5,7 +5,7 @@ Imports OPUS.GardaRio
 Imports OPUS.UI.General.MiscFunc
 Imports ActiveReports
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

@@ -4,7 +4,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Types
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>

@@ -10,7 +10,7 @@ Imports VB = Microsoft.VisualBasic
 Imports OPUS.GardaRio.mod_BusinessLogic
 Imports OPUS.GardaRio.mod_BestUtil
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
 

@@ -13,7 +13,7 @@ Imports Rallavik.BusinessLogic.Entities
 Imports Rallavik.BusinessLogic.DA.ADO
 
 
-Namespace GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     Private Const file_behandlerkrav As String = "Behandlerkrav-2007-09-20-eksempel-fysio.xml"

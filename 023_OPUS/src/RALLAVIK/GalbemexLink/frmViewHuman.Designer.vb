@@ -1,5 +1,5 @@
 Imports OPUS
-Namespace Global.RALLAVIK.GalbemexLink
+Namespace GalbemexLink
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmViewHuman
     Inherits System.Windows.Forms.Form
@@ -26,8 +26,8 @@ Partial Class frmViewHuman
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmViewHuman))
         Me.DV = New System.Windows.Forms.DataGridView()
-        Me.btnOK = New RALLAVIK.UI.General.RallavikButton()
-        Me.cmdPrint = New RALLAVIK.UI.General.RallavikButton()
+        Me.btnOK = New OPUS.UI.General.OpusButton()
+        Me.cmdPrint = New OPUS.UI.General.OpusButton()
         Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DataGridViewTextBoxColumn2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DataGridViewTextBoxColumn3 = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -38,20 +38,20 @@ Partial Class frmViewHuman
         Me.Oppgjorsnr = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Pasnr = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Pasnavn = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.RallavikGroupBox2 = New RALLAVIK.UI.General.RallavikGroupBox()
-        Me.RallavikLabel6 = New RALLAVIK.UI.General.RallavikLabel()
-        Me.txtID = New RALLAVIK.UI.General.RallavikTextBox()
-        Me.RallavikLabel5 = New RALLAVIK.UI.General.RallavikLabel()
-        Me.txtDato = New RALLAVIK.UI.General.RallavikTextBox()
-        Me.RallavikLabel3 = New RALLAVIK.UI.General.RallavikLabel()
-        Me.txtStatus = New RALLAVIK.UI.General.RallavikTextBox()
-        Me.txtType = New RALLAVIK.UI.General.RallavikTextBox()
-        Me.RallavikLabel4 = New RALLAVIK.UI.General.RallavikLabel()
-        Me.RallavikGroupBox1 = New RALLAVIK.UI.General.RallavikGroupBox()
-        Me.RallavikLabel2 = New RALLAVIK.UI.General.RallavikLabel()
-        Me.txtOrgNr = New RALLAVIK.UI.General.RallavikTextBox()
-        Me.txtNavn = New RALLAVIK.UI.General.RallavikTextBox()
-        Me.RallavikLabel1 = New RALLAVIK.UI.General.RallavikLabel()
+        Me.RallavikGroupBox2 = New OPUS.UI.General.OpusGroupBox()
+        Me.RallavikLabel6 = New OPUS.UI.General.OpusLabel()
+        Me.txtID = New OPUS.UI.General.OpusTextBox()
+        Me.RallavikLabel5 = New OPUS.UI.General.OpusLabel()
+        Me.txtDato = New OPUS.UI.General.OpusTextBox()
+        Me.RallavikLabel3 = New OPUS.UI.General.OpusLabel()
+        Me.txtStatus = New OPUS.UI.General.OpusTextBox()
+        Me.txtType = New OPUS.UI.General.OpusTextBox()
+        Me.RallavikLabel4 = New OPUS.UI.General.OpusLabel()
+        Me.RallavikGroupBox1 = New OPUS.UI.General.OpusGroupBox()
+        Me.RallavikLabel2 = New OPUS.UI.General.OpusLabel()
+        Me.txtOrgNr = New OPUS.UI.General.OpusTextBox()
+        Me.txtNavn = New OPUS.UI.General.OpusTextBox()
+        Me.RallavikLabel1 = New OPUS.UI.General.OpusLabel()
         CType(Me.DV, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.RallavikGroupBox2.SuspendLayout()
         Me.RallavikGroupBox1.SuspendLayout()
@@ -335,23 +335,23 @@ Partial Class frmViewHuman
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents RallavikGroupBox1 As RALLAVIK.UI.General.RallavikGroupBox
-    Friend WithEvents txtNavn As RALLAVIK.UI.General.RallavikTextBox
-    Friend WithEvents RallavikLabel1 As RALLAVIK.UI.General.RallavikLabel
-    Friend WithEvents RallavikLabel2 As RALLAVIK.UI.General.RallavikLabel
-    Friend WithEvents txtOrgNr As RALLAVIK.UI.General.RallavikTextBox
-    Friend WithEvents RallavikGroupBox2 As RALLAVIK.UI.General.RallavikGroupBox
-    Friend WithEvents RallavikLabel3 As RALLAVIK.UI.General.RallavikLabel
-    Friend WithEvents txtStatus As RALLAVIK.UI.General.RallavikTextBox
-    Friend WithEvents txtType As RALLAVIK.UI.General.RallavikTextBox
-    Friend WithEvents RallavikLabel4 As RALLAVIK.UI.General.RallavikLabel
-    Friend WithEvents RallavikLabel6 As RALLAVIK.UI.General.RallavikLabel
-    Friend WithEvents txtID As RALLAVIK.UI.General.RallavikTextBox
-    Friend WithEvents RallavikLabel5 As RALLAVIK.UI.General.RallavikLabel
-    Friend WithEvents txtDato As RALLAVIK.UI.General.RallavikTextBox
+    Friend WithEvents RallavikGroupBox1 As OPUS.UI.General.OpusGroupBox
+    Friend WithEvents txtNavn As OPUS.UI.General.OpusTextBox
+    Friend WithEvents RallavikLabel1 As OPUS.UI.General.OpusLabel
+    Friend WithEvents RallavikLabel2 As OPUS.UI.General.OpusLabel
+    Friend WithEvents txtOrgNr As OPUS.UI.General.OpusTextBox
+    Friend WithEvents RallavikGroupBox2 As OPUS.UI.General.OpusGroupBox
+    Friend WithEvents RallavikLabel3 As OPUS.UI.General.OpusLabel
+    Friend WithEvents txtStatus As OPUS.UI.General.OpusTextBox
+    Friend WithEvents txtType As OPUS.UI.General.OpusTextBox
+    Friend WithEvents RallavikLabel4 As OPUS.UI.General.OpusLabel
+    Friend WithEvents RallavikLabel6 As OPUS.UI.General.OpusLabel
+    Friend WithEvents txtID As OPUS.UI.General.OpusTextBox
+    Friend WithEvents RallavikLabel5 As OPUS.UI.General.OpusLabel
+    Friend WithEvents txtDato As OPUS.UI.General.OpusTextBox
     Friend WithEvents DV As System.Windows.Forms.DataGridView
-    Friend WithEvents btnOK As RALLAVIK.UI.General.RallavikButton
-    Protected Friend WithEvents cmdPrint As RALLAVIK.UI.General.RallavikButton
+    Friend WithEvents btnOK As OPUS.UI.General.OpusButton
+    Protected Friend WithEvents cmdPrint As OPUS.UI.General.OpusButton
     Friend WithEvents ID As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Feil As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Oppgjorsnr As System.Windows.Forms.DataGridViewTextBoxColumn

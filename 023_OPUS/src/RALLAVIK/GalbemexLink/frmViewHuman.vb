@@ -10,7 +10,7 @@ Imports System.Globalization
 Imports ADODB
 
 
-Namespace Global.RALLAVIK.GalbemexLink
+Namespace GalbemexLink
 Public Class frmViewHuman
     Private Con As Connection
     Private AppRecType As AppRecSource
@@ -167,7 +167,7 @@ Public Class frmViewHuman
     Private Sub DV_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If DV.SelectedRows.Count > 1 Then
             Dim iActorID As Integer = DV.SelectedRows.Item(0).Cells.Item("ActorID").Value
-            If iActorID Then RallavikGlobal.Instance.ChangeActiveCustomer(sender, iActorID, False, False, False)
+            If iActorID Then OpusGlobal.Instance.ChangeActiveCustomer(sender, iActorID, False, False, False)
         End If
     End Sub
 
@@ -181,7 +181,7 @@ Public Class frmViewHuman
                         Dim _ActorID As Integer = _cell.Value
                         ' A zero ActorID is False, so rows without a matched patient switch
                         ' nothing.
-                        If _ActorID Then RallavikGlobal.Instance.ChangeActiveCustomer(sender, _ActorID, False, False, False)
+                        If _ActorID Then OpusGlobal.Instance.ChangeActiveCustomer(sender, _ActorID, False, False, False)
                     End If
                 End If
             End If

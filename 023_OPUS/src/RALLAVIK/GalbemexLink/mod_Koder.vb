@@ -1,5 +1,5 @@
 Imports OPUS
-Namespace Global.RALLAVIK.GalbemexLink
+Namespace GalbemexLink
 ''' <summary>
 ''' Every code must fit in a Short, from -32768 to 32767. The highest value used here is 32104.
 ''' These are Const values, so other assemblies copy them at compile time and must be rebuilt after

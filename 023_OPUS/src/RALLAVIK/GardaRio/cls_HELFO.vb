@@ -3,7 +3,7 @@ Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Be
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common
 Imports RALLAVIK.UI.General
 
-Namespace Global.RALLAVIK.GardaRio
+Namespace GalbemexLink
 Partial Public Class cls_HELFO
 
     ''' <summary>
@@ -11,7 +11,7 @@ Partial Public Class cls_HELFO
     ''' same handler. Nothing is added when jrID is 0 or less or when no invoice row is found. With
     ''' _kredit set, only the credit target is written. Any exception makes the result Nothing.
     ''' </summary>
-    Public Function SkrivNoTrygdSkjema17(BehandlerKrav As BehandlerKravHandler, jrID As Integer, PrintRpt As Boolean, InsuranceSystem As RallavikNInsuranceSystem, Optional bForce As Boolean = False, Optional _kredit As Boolean = False) As BehandlerKravHandler
+    Public Function SkrivNoTrygdSkjema17(BehandlerKrav As BehandlerKravHandler, jrID As Integer, PrintRpt As Boolean, InsuranceSystem As OpusNInsuranceSystem, Optional bForce As Boolean = False, Optional _kredit As Boolean = False) As BehandlerKravHandler
 
         '- Klargjøring
         Dim _Regningsnr(30) As String
@@ -48,7 +48,7 @@ Partial Public Class cls_HELFO
         Dim DirekteOppgjor As Boolean
         Dim Rettighet As Boolean
 
-        Dim RefType As RallavikNRefType15
+        Dim RefType As OpusNRefType15
         Dim Refusjon As Integer
 
         Dim DOppgjorNr As String
@@ -235,7 +235,7 @@ Partial Public Class cls_HELFO
                         RefType = BNum(rs.Fields("Regningtype").Value)
                         Refusjon = BNum(rs.Fields("RefusjonOrto").Value)
 
-                        If RefType = RallavikNRefType15.Bitt Then
+                        If RefType = OpusNRefType15.Bitt Then
                             ' Bitt invoices take the sibling flag from the invoice when the
                             ' patient record has none. Any positive RefusjonOrto sets the flag,
                             ' but only levels 4 and 5 give a sibling discount.
@@ -263,7 +263,7 @@ Partial Public Class cls_HELFO
 
                         ' For Bitt invoices the description gets the refund percent from
                         ' SettRefProsent appended after a dash.
-                        If RefType = RallavikNRefType15.Bitt Then UtredeningFaktura = UtredeningFaktura & " - " & SettRefProsent(BNum(rs.Fields("RefusjonOrto").Value)) & "%"
+                        If RefType = OpusNRefType15.Bitt Then UtredeningFaktura = UtredeningFaktura & " - " & SettRefProsent(BNum(rs.Fields("RefusjonOrto").Value)) & "%"
 
                         DirekteGiro = CBool(rs.Fields("DirekteGiro").Value)
                         HPR = BStr(rs.Fields("HPR").Value)
@@ -290,7 +290,7 @@ Partial Public Class cls_HELFO
                         ' A line with a refund level of 75 or more switches RefType to TUFKjort.
                         ' RefType is not reset per line, so every later line and the totals after
                         ' the loop are also handled as TUFKjort.
-                        If BNum(rs.Fields("Refusjon").Value) >= 75 Then _Refusjon = rs.Fields("Refusjon").Value - 75 : RefType = RallavikNRefType15.TUFKjort
+                        If BNum(rs.Fields("Refusjon").Value) >= 75 Then _Refusjon = rs.Fields("Refusjon").Value - 75 : RefType = OpusNRefType15.TUFKjort
 
                         inData(0) = CStr(i)
                         If Not IsDBNull(rs.Fields("BehDato").Value) Then
@@ -348,30 +348,30 @@ Partial Public Class cls_HELFO
                             inData(8) = 1
                         End If
 
-                        If RefType = RallavikNRefType15.Bitt Then
+                        If RefType = OpusNRefType15.Bitt Then
                             If DirekteOppgjor Then
                                 inData(5) = BNum(rs.Fields("FKHon").Value)
                             Else
                                 inData(5) = BNum(rs.Fields("FKHon1").Value)
                             End If
-                        ElseIf RefType = RallavikNRefType15.BittF And Refusjon = 100 Then
+                        ElseIf RefType = OpusNRefType15.BittF And Refusjon = 100 Then
                             If DirekteOppgjor Then
                                 inData(5) = BNum(rs.Fields("FKHon").Value)
                             Else
                                 inData(5) = BNum(rs.Fields("FKHon1").Value)
                             End If
-                        ElseIf RefType = RallavikNRefType15.BittF And Refusjon <> 100 Then
+                        ElseIf RefType = OpusNRefType15.BittF And Refusjon <> 100 Then
                             inData(5) = BNum(rs.Fields("FKHon2").Value)
                             If DirekteOppgjor Then
                                 If FrikortDato Then
                                     If BNum(inData(5)) < BNum(rs.Fields("RefHon").Value) Then
-                                        If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             inData(6) = BNum(rs.Fields("FKHon").Value)
                                         Else
                                             inData(6) = BNum(rs.Fields("FKHon").Value)
                                         End If
                                     Else
-                                        If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             ' Ref50 halves the tariff amount, so RefHon 400 with
                                             ' count 2 gives 400.
                                             inData(6) = BNum(rs.Fields("RefHon").Value) * BNum(inData(8)) / 2
@@ -387,7 +387,7 @@ Partial Public Class cls_HELFO
                             End If
                         Else
                             Select Case RefType
-                                Case RallavikNRefType15.TUFKjort
+                                Case OpusNRefType15.TUFKjort
                                     If DirekteOppgjor Then
                                         _FKHon(i) = BNum(rs.Fields("FKHon").Value)
                                         inData(5) = BNum(rs.Fields("FKHon").Value)
@@ -397,8 +397,8 @@ Partial Public Class cls_HELFO
                                     End If
                                     _Takst(i) = 0
                                     inData(6) = 0
-                                Case RallavikNRefType15.PerioB, RallavikNRefType15.Infeksjon, RallavikNRefType15.Svulst, RallavikNRefType15.Attrisjon, RallavikNRefType15.Hypo, RallavikNRefType15.Allergi, RallavikNRefType15.TannskadeA, RallavikNRefType15.RøntgenLege
-                                    If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                Case OpusNRefType15.PerioB, OpusNRefType15.Infeksjon, OpusNRefType15.Svulst, OpusNRefType15.Attrisjon, OpusNRefType15.Hypo, OpusNRefType15.Allergi, OpusNRefType15.TannskadeA, OpusNRefType15.RøntgenLege
+                                    If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         inData(7) = BNum(rs.Fields("FKHon2").Value) - Decimal.Round(CDec(BNum(rs.Fields("FKHon2").Value)))
                                         inData(5) = BNum(rs.Fields("FKHon2").Value)
                                     Else
@@ -407,13 +407,13 @@ Partial Public Class cls_HELFO
                                     If DirekteOppgjor Then
                                         If FrikortDato Then
                                             If BNum(inData(5)) < BNum(rs.Fields("RefHon").Value) Then
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     inData(6) = Decimal.Round(CDec(BNum(rs.Fields("FKHon").Value * BNum(inData(8)))))
                                                 Else
                                                     inData(6) = BNum(rs.Fields("FKHon").Value) * BNum(inData(8))
                                                 End If
                                             Else
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     inData(6) = Decimal.Round(CDec(BNum(rs.Fields("FKHon2").Value) * BNum(inData(8))))
                                                 Else
                                                     inData(6) = BNum(rs.Fields("FKHon2").Value) * BNum(inData(8))
@@ -421,13 +421,13 @@ Partial Public Class cls_HELFO
                                             End If
                                         Else
                                             If BNum(inData(5)) < BNum(rs.Fields("RefHon").Value) Then
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     inData(6) = Decimal.Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(inData(8)) / 2))
                                                 Else
                                                     inData(6) = BNum(rs.Fields("FKHon").Value)
                                                 End If
                                             Else
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     inData(6) = Decimal.Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(inData(8)) / 2))
                                                 Else
                                                     inData(6) = BNum(rs.Fields("RefHon").Value) * BNum(inData(8))
@@ -435,7 +435,7 @@ Partial Public Class cls_HELFO
                                             End If
                                         End If
                                     Else
-                                        If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             inData(6) = Decimal.Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(inData(8)) / 2))
                                         Else
                                             If inData(5) < BNum(rs.Fields("RefHon").Value) Then
@@ -470,7 +470,7 @@ Partial Public Class cls_HELFO
                                 inData(6) = BNum(inData(5)) 'Skal være 0
                                 inData(7) = 0
                             Else
-                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                     inData(7) = Decimal.Round(CDec(BNum(inData(5)))) - Decimal.Round(CDec(BNum(inData(6))))
                                 Else
                                     inData(7) = BNum(inData(5)) - BNum(inData(6))
@@ -487,7 +487,7 @@ Partial Public Class cls_HELFO
                                     If FrikortDato Then
                                         inData(5) = 0
                                         If DirekteOppgjor Then
-                                            If RefType = RallavikNRefType15.PerioB Then
+                                            If RefType = OpusNRefType15.PerioB Then
                                                 inData(7) = 0
                                             Else
                                                 ' The share is only the fractional part left by
@@ -498,7 +498,7 @@ Partial Public Class cls_HELFO
                                             inData(5) = BNum(rs.Fields("FKHon2").Value)
                                         Else
                                             inData(6) = (BNum(rs.Fields("FKHon2").Value) / 100) * 80
-                                            If RefType = RallavikNRefType15.PerioB Then
+                                            If RefType = OpusNRefType15.PerioB Then
                                                 inData(7) = 0
                                             Else
                                                 inData(7) = (BNum(rs.Fields("FKHon2").Value) / 100) * 20
@@ -507,7 +507,7 @@ Partial Public Class cls_HELFO
                                     Else
                                         inData(5) = 0
                                         inData(6) = (BNum(rs.Fields("FKHon2").Value) / 100) * 80
-                                        If RefType = RallavikNRefType15.PerioB Then
+                                        If RefType = OpusNRefType15.PerioB Then
                                             inData(7) = 0
                                         Else
                                             inData(7) = (BNum(rs.Fields("FKHon2").Value) / 100) * 20
@@ -516,7 +516,7 @@ Partial Public Class cls_HELFO
                                 Else
                                     inData(5) = 0
                                     inData(6) = (BNum(rs.Fields("FKHon2").Value) / 100) * 80
-                                    If RefType = RallavikNRefType15.PerioB Then
+                                    If RefType = OpusNRefType15.PerioB Then
                                         inData(7) = 0
                                     Else
                                         inData(7) = (BNum(rs.Fields("FKHon2").Value) / 100) * 20
@@ -525,7 +525,7 @@ Partial Public Class cls_HELFO
                             Else
                                 If IsFrikortRef15(RefType, "") Then
                                     If FrikortDato Then
-                                        If RefType = RallavikNRefType15.PerioB Then
+                                        If RefType = OpusNRefType15.PerioB Then
                                             inData(7) = 0
                                         Else
                                             inData(7) = BNum(rs.Fields("FKHon2").Value) - Decimal.Round(CDec(BNum(rs.Fields("FKHon2").Value)))   'Saksbeh. Tilbakeført Andelsfix
@@ -538,7 +538,7 @@ Partial Public Class cls_HELFO
                                     End If
                                 Else
                                     If DirekteOppgjor Then
-                                        If RefType = RallavikNRefType15.TUF OrElse RefType = RallavikNRefType15.TUFKjort Then
+                                        If RefType = OpusNRefType15.TUF OrElse RefType = OpusNRefType15.TUFKjort Then
                                             inData(6) = 0
                                             inData(5) = BNum(rs.Fields("FKHon").Value)
                                         Else
@@ -546,7 +546,7 @@ Partial Public Class cls_HELFO
                                             inData(6) = 0
                                         End If
                                     Else
-                                        If RefType = RallavikNRefType15.TUF OrElse RefType = RallavikNRefType15.TUFKjort Then
+                                        If RefType = OpusNRefType15.TUF OrElse RefType = OpusNRefType15.TUFKjort Then
                                             inData(6) = 0
                                             inData(5) = BNum(rs.Fields("FKHon1").Value)
                                         Else
@@ -562,20 +562,20 @@ Partial Public Class cls_HELFO
                         ' These overrides run after the general split and the 423/504 rules, so
                         ' they win for the listed codes.
                         Select Case RefType
-                            Case RallavikNRefType15.Sjeldne, RallavikNRefType15.LKG
+                            Case OpusNRefType15.Sjeldne, OpusNRefType15.LKG
                                 Select Case inData(4)
                                     Case "201", "202", "203", "204", "210", "211", "212", "301", "302", "303", "304", "306"
                                         inData(6) = BNum(rs.Fields("FKHon").Value)
                                 End Select
-                            Case RallavikNRefType15.PerioB, RallavikNRefType15.PerioA
+                            Case OpusNRefType15.PerioB, OpusNRefType15.PerioA
                                 ' For PerioA, only 705–707 get share 0. For PerioB, every code
                                 ' except 423 and 705–707 gets share 0.
                                 Select Case inData(4)
                                     Case "423"
                                     Case "705", "706", "707"
-                                        If RefType = RallavikNRefType15.PerioA Then inData(7) = 0
+                                        If RefType = OpusNRefType15.PerioA Then inData(7) = 0
                                     Case Else
-                                        If RefType <> RallavikNRefType15.PerioA Then inData(7) = 0
+                                        If RefType <> OpusNRefType15.PerioA Then inData(7) = 0
                                 End Select
                                 If inData(4) = "501" And rs.Fields("Refusjon").Value = 10 Then
                                     If FrikortDato Then
@@ -594,7 +594,7 @@ Partial Public Class cls_HELFO
                                         inData(11) = rs.Fields("Refusjon").Value
                                     End If
                                 End If
-                            Case RallavikNRefType15.SAMK
+                            Case OpusNRefType15.SAMK
                                 Select Case inData(4)
                                     Case "705", "706", "707"
                                         inData(7) = 0
@@ -613,10 +613,10 @@ Partial Public Class cls_HELFO
                             If FrikortDato Then
                                 tNettoSum += BNum(inData(5))
                             Else
-                                If RefType = RallavikNRefType15.BittF And Refusjon = 100 Then
+                                If RefType = OpusNRefType15.BittF And Refusjon = 100 Then
                                     tNettoSum += BNum(inData(5))
                                 Else
-                                    If RefType = RallavikNRefType15.BittF And Refusjon <> 100 Then
+                                    If RefType = OpusNRefType15.BittF And Refusjon <> 100 Then
                                         tNettoSum += BNum(inData(6))
                                     Else
                                         tNettoSum += BNum(inData(6))
@@ -627,7 +627,7 @@ Partial Public Class cls_HELFO
                             tNettoSum += BNum(inData(5))
                         End If
                         If FrikortDato Then
-                            If RefType <> RallavikNRefType15.BittF Then
+                            If RefType <> OpusNRefType15.BittF Then
                                 tNettoSum += BNum(inData(7))
                             End If
                         End If
@@ -641,23 +641,23 @@ Partial Public Class cls_HELFO
                     ' After this step and the two below, only IsRefTakst17 types that are neither
                     ' in the list below nor BittF keep a patient share total.
                     If Not IsRefTakst17(RefType) Then
-                        If RefType = RallavikNRefType15.PerioB Then
+                        If RefType = OpusNRefType15.PerioB Then
                             sumFrikort = 0
                         Else
                             sumFrikort = 0
                         End If
                     End If
                     Select Case RefType
-                        Case RallavikNRefType15.PerioB, RallavikNRefType15.Sjeldne, RallavikNRefType15.LKG, RallavikNRefType15.SAMK, RallavikNRefType15.TUFKjort, RallavikNRefType15.RøntgenLege
+                        Case OpusNRefType15.PerioB, OpusNRefType15.Sjeldne, OpusNRefType15.LKG, OpusNRefType15.SAMK, OpusNRefType15.TUFKjort, OpusNRefType15.RøntgenLege
                             '- Fra 2010 skal det ikke være egenandeler på periodisk undersøkelse (PerioB).
-                            If RefType = RallavikNRefType15.PerioB Then
+                            If RefType = OpusNRefType15.PerioB Then
                                 sumFrikort = 0
                             Else
                                 sumFrikort = 0
                             End If
                     End Select
 
-                    If RefType = RallavikNRefType15.BittF Then sumFrikort = 0
+                    If RefType = OpusNRefType15.BittF Then sumFrikort = 0
 
                     ' This must come after the zeroing above. When PasFrikortDato is set, the
                     ' share is folded into sumI and the treatment element is sent with share 0.
@@ -670,7 +670,7 @@ Partial Public Class cls_HELFO
                     _BehForm = IID
 
                     '- Klart til å skrive ut
-                    If RefType = RallavikNRefType15.PerioB Then sumFrikort = 0
+                    If RefType = OpusNRefType15.PerioB Then sumFrikort = 0
                     ' sumFrikort and tNettoSum are the two NOK amounts of the treatment element.
                     BehandlerKrav.AddBehandlingTarget(FrikortKode, "1", Trim(BStr(rs2.Fields("Sykdomslistepunkt").Value)), Nothing, Nothing, Nothing, Nothing, Trim(BStr(rs2.Fields("HPR").Value)), SoeskenType, SoeskenTypeBeskrivelse, BehandlingsSted, BehandlingsStedTekst, sumFrikort, "NOK", tNettoSum, "NOK")
                     If BStr(rs2.Fields("PasICD10").Value) <> "" Then
@@ -731,7 +731,7 @@ Partial Public Class cls_HELFO
                     ' that Region returns for 0.
                     If FlateArrRes.Count = 0 Then
                         Select Case InsuranceSystem
-                            Case RallavikNInsuranceSystem.IS2017
+                            Case OpusNInsuranceSystem.IS2017
                                 FlateArr = Region(0)
                                 For i = 0 To FlateArr.Count - 1
                                     Dim aj As String() = FlateArr(i)
@@ -753,7 +753,7 @@ Partial Public Class cls_HELFO
                     ' rest.
                     For i = 0 To FlateArrRes.Count - 1
                         Select Case InsuranceSystem
-                            Case RallavikNInsuranceSystem.IS2017
+                            Case OpusNInsuranceSystem.IS2017
                                 Dim vT() As String = FlateArrRes(i)
                                 If vT(1) > 0 And Not vT(3) = "J" Then
                                     BehandlerKrav.AddTann(vT(1) & vT(2), vT(3)) 'Tanntildeler

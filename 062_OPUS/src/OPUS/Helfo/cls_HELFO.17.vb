@@ -13,7 +13,7 @@ Partial Public Class cls_HELFO
 	''' when jrID is 0 or less, or when no TKassen row is found. It comes back as Nothing if any
 	''' step throws. PrintRpt, bForce, Hon1-based sRefSum and TUFRef do not affect what is added.
 	''' </summary>
-	Public Function SkrivNoTrygdSkjema15(ByVal BehandlerKrav As OPUS.MessageTools.Helfo.P3.Components.BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False)
+	Public Function SkrivNoTrygdSkjema15(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False)
 		Dim CopyID As Long
 		Dim i As Long
 		Dim sSql As String

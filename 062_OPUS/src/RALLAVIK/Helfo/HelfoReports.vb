@@ -4,7 +4,7 @@ Imports RALLAVIK.Global
 Imports RALLAVIK.UI.General
 Imports DataDynamics.ActiveReports
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
     Public Class HelfoReports
         Private Con As ADODB.Connection
 
@@ -51,7 +51,7 @@ Namespace RALLAVIK.Helfo
             End If
 
             If _preview Then
-                PrintUI.PrintReportWithPreview(RallavikGlobal.Instance().ActiveComputer.ComputerID, rpt, "", PrintType.Labels, False)
+                PrintUI.PrintReportWithPreview(OpusGlobal.Instance().ActiveComputer.ComputerID, rpt, "", PrintType.Labels, False)
             Else
                 PrintUI.PrintReport(rpt, PrintType.Labels)
             End If

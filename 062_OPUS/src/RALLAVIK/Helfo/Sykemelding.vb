@@ -14,7 +14,7 @@ Imports RALLAVIK.Helfo.GalbemexHelper.DialogmeldingHandler
 
 Imports Galbemex.Samhandling.KomClient.ClientCore
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 ''' <summary>
 ''' Builds one sick-leave certificate (2011 or 2019 layout), wraps it in a message header, then
 ''' signs and sends it or saves it to file. Fields carry state between steps: rsNAV, the sender
@@ -41,8 +41,8 @@ Public Class Sykemelding
     ''' which skips the Friskmeldingsplan and Oppfolgingsplan blocks.
     ''' </summary>
     Private Gjelder As Integer = 0
-    Private _rallavikSettings As RALLAVIK.Global.RallavikSetting = Nothing
-    Private _galbemexSettings As RALLAVIK.General.GroupSetting = Nothing
+    Private _rallavikSettings As OPUS.Global.OpusSetting = Nothing
+    Private _galbemexSettings As OPUS.General.GroupSetting = Nothing
     Private _employeePersonalNo As String = ""
     Private senderOrgNo As String = ""
     Private senderName As String = ""
@@ -74,8 +74,8 @@ Public Class Sykemelding
     ''' </summary>
     Public Sub New(_adoCon As ADODB.Connection)
         adoCon = _adoCon
-        _rallavikSettings = New RALLAVIK.Global.RallavikSetting(False)
-        _galbemexSettings = _rallavikSettings.GetSettingGroup(RALLAVIK.Global.SettingStructureType.SykMeldSettings)
+        _rallavikSettings = New OPUS.Global.OpusSetting(False)
+        _galbemexSettings = _rallavikSettings.GetSettingGroup(OPUS.Global.SettingStructureType.SykMeldSettings)
     End Sub
 
     Public Sub SignUsingSmartCard()
@@ -259,7 +259,7 @@ Public Class Sykemelding
             ' Returning Nothing makes the caller report "Sending av sykemelding feilet!".
             If recs.Fields("HasDNumber").Value <> 0 Then
                 If Not IsDate(recs.Fields("Birthdate").Value) Or Not (Len(BStr(recs.Fields("PersonalNo").Value)) = 5) Then
-                    RALLAVIK.UI.General.UserMessage.ShowError("Pasientens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
+                    OPUS.UI.General.UserMessage.ShowError("Pasientens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
                     Return Nothing
                 End If
                 ' BuildDNumber derives the first part from the birth date. The 5-digit PersonalNo
@@ -268,7 +268,7 @@ Public Class Sykemelding
                 PersNrIdent = "DNR"
             Else
                 If Not IsDate(recs.Fields("Birthdate").Value) Or Not (Len(BStr(recs.Fields("PersonalNo").Value)) = 5) Then
-                    RALLAVIK.UI.General.UserMessage.ShowError("Pasientens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
+                    OPUS.UI.General.UserMessage.ShowError("Pasientens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
                     Return Nothing
                 End If
                 ' Example: birth date 5 Jan 1990 with PersonalNo "12345" gives "050190" & "12345"
@@ -307,7 +307,7 @@ Public Class Sykemelding
         ' Both queries return the same columns. Only the source of DisplayedName differs:
         ' MainActor.LastName in the PN variant. Later reads therefore do not care which branch
         ' ran.
-        If Global.RALLAVIK.Global.RallavikGlobal.Instance.App.MinorType = Global.RALLAVIK.Main.MinorApplicationType.PN Then
+        If Global.OPUS.Global.OpusGlobal.Instance.App.MinorType = Global.OPUS.Main.MinorApplicationType.PN Then
             SenderSQL = "SELECT MainActor.ActorID, EmployeeActor.EmployeeLicenseID AS BID, MainActor.Country, MainActor.OrgNo, MainActor.LastName AS DisplayedName, MainActor.Home, "
             SenderSQL &= "MainActor.[Work], MainActor.Mobile, MainActor.Fax, Address.Address1, Address.Address2, Address.City, Address.PostalCode, MainActor.AccountNumber "
             SenderSQL &= "FROM lnkEmployeeBusiness INNER JOIN EmployeeActor ON lnkEmployeeBusiness.Employee_ID = EmployeeActor.ActorID INNER JOIN "
@@ -334,14 +334,14 @@ Public Class Sykemelding
                 If Not rst.EOF Then
                     If rst.Fields("HasDNumber").Value <> 0 Then
                         If Not IsDate(rst.Fields("Birthdate").Value) Or Not (Len(BStr(rst.Fields("PersonalNo").Value)) = 5) Then
-                            RALLAVIK.UI.General.UserMessage.ShowError("Behandlerens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
+                            OPUS.UI.General.UserMessage.ShowError("Behandlerens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
                             Return Nothing
                         End If
                         PersNr = BuildDNumber(rst.Fields("BirthDate").Value) & BStr(rst.Fields("PersonalNo").Value)
                         PersNrIdent = "DNR"
                     Else
                         If Not IsDate(rst.Fields("Birthdate").Value) Or Not (Len(BStr(rst.Fields("PersonalNo").Value)) = 5) Then
-                            RALLAVIK.UI.General.UserMessage.ShowError("Behandlerens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
+                            OPUS.UI.General.UserMessage.ShowError("Behandlerens fulle personnummer må fylles ut på personaliakortet" & vbNewLine & "før innsending kan utføres!")
                             Return Nothing
                         End If
                         PersNr = Format(rst.Fields("BirthDate").Value, "ddMMyy") & rst.Fields("PersonalNo").Value
@@ -399,7 +399,7 @@ Public Class Sykemelding
         msgHead = CreateSykMeldMsgHead(BID, RID, navRowId, toDisc)
 
         If IsNothing(msgHead) Then
-            RALLAVIK.UI.General.UserMessage.ShowError("Sending av sykemelding feilet!")
+            OPUS.UI.General.UserMessage.ShowError("Sending av sykemelding feilet!")
             ' Return Nothing from a Boolean function gives False to the caller.
             Return Nothing
         End If
@@ -875,7 +875,7 @@ Public Class Sykemelding
         ' _employeePersonalNo comes from CreateMsgHead. By this point the ho:Behandler name has
         ' already been added, and returning leaves the partly built document unused.
         If String.IsNullOrWhiteSpace(_employeePersonalNo) Then
-            RALLAVIK.UI.General.UserMessage.ShowError("Employee PersonalNo is missing!")
+            OPUS.UI.General.UserMessage.ShowError("Employee PersonalNo is missing!")
             Return False
         End If
         xmlMsgDoc = xmlMsgDoc.NewChild("ho:Id", "")
@@ -911,7 +911,7 @@ Public Class Sykemelding
         ' A last part with no space, meaning postcode without city or the reverse, stops the build
         ' here.
         If strPoststed.Length <= 1 Then
-            RALLAVIK.UI.General.UserMessage.ShowError("Employee postcode or city is missing!")
+            OPUS.UI.General.UserMessage.ShowError("Employee postcode or city is missing!")
             Return False
         Else
             Dim postcode As String = strPoststed(0)
@@ -979,7 +979,7 @@ Public Class Sykemelding
             Try
                 SignUsingSmartCard()
             Catch ex As Exception
-                RALLAVIK.UI.General.UserMessage.ShowError("Signering med smartkort feilet. Sending avbrytes, prøv igjen!" & vbCrLf & "Sjekk at kortet står i leseren." & vbCrLf & ex.ToString)
+                OPUS.UI.General.UserMessage.ShowError("Signering med smartkort feilet. Sending avbrytes, prøv igjen!" & vbCrLf & "Sjekk at kortet står i leseren." & vbCrLf & ex.ToString)
                 ' Undoes the two writes made before signing: the lnkBetalingEDI row and MsgId.
                 ' After this, SjekkStatus returns Ingen for this row, and the next attempt starts
                 ' with a fresh GUID.
@@ -1008,7 +1008,7 @@ Public Class Sykemelding
         msgHead = CreateSykMeldMsgHead(_BID, _RID, _id, _todisk)
 
         If IsNothing(msgHead) Then
-            RALLAVIK.UI.General.UserMessage.ShowError("Sending av sykemelding feilet!")
+            OPUS.UI.General.UserMessage.ShowError("Sending av sykemelding feilet!")
             Return Nothing
         End If
 
@@ -1274,7 +1274,7 @@ Public Class Sykemelding
 
                         End If
                     Else
-                        RALLAVIK.UI.General.UserMessage.ShowError("Diagnosekoden forventes å inneholde '.' (en prikk)!")
+                        OPUS.UI.General.UserMessage.ShowError("Diagnosekoden forventes å inneholde '.' (en prikk)!")
                         Return False
                     End If
                 Next
@@ -1513,7 +1513,7 @@ Public Class Sykemelding
             Try
                 SignUsingSmartCard()
             Catch ex As Exception
-                RALLAVIK.UI.General.UserMessage.ShowError("Signering med smartkort feilet. Sending avbrytes, prøv igjen!" & vbCrLf & "Sjekk at kortet står i leseren." & vbCrLf & ex.ToString)
+                OPUS.UI.General.UserMessage.ShowError("Signering med smartkort feilet. Sending avbrytes, prøv igjen!" & vbCrLf & "Sjekk at kortet står i leseren." & vbCrLf & ex.ToString)
                 adoCon.Execute("Delete From lnkBetalingEDI Where MessageGuid='" & CheckGuid(msgHead.MessageId) & "'")
                 adoCon.Execute("Update NoNAV0807 Set MsgID=NULL Where NoNAV0807ID=" & _id)
                 isValid = False
@@ -1711,7 +1711,7 @@ Public Class Sykemelding
 
         Dim success As Boolean = True
 
-        Dim setting As RALLAVIK.General.Setting = Nothing
+        Dim setting As OPUS.General.Setting = Nothing
 
         Dim galbemexServer As String = ""
         Dim galbemexPort As String = ""
@@ -1721,10 +1721,10 @@ Public Class Sykemelding
         Try
             ' The first value of LddSettings selects the route: 1 uses SendToGalbemex, 2 uses the web
             ' service. _galbemexSettings is reused for whichever group is read last.
-            _galbemexSettings = _rallavikSettings.GetSettingGroup(RALLAVIK.Global.SettingStructureType.LddSettings)
+            _galbemexSettings = _rallavikSettings.GetSettingGroup(OPUS.Global.SettingStructureType.LddSettings)
             setting = _galbemexSettings(0)
             If BNum(setting.Value) = 1 Then
-                _galbemexSettings = _rallavikSettings.GetSettingGroup(RALLAVIK.Global.SettingStructureType.SykMeldSettings)
+                _galbemexSettings = _rallavikSettings.GetSettingGroup(OPUS.Global.SettingStructureType.SykMeldSettings)
                 ' SykMeldSettings are read by position: 0 server, 1 port, 2 user id, 3 password.
                 ' Reordering the group changes what is sent where. An empty port makes CInt throw,
                 ' which the outer Catch reports.
@@ -1748,21 +1748,21 @@ Public Class Sykemelding
                 Dim strReturn As String = ""
                 strReturn = SendToGalbemex(galbemexServer, CInt(galbemexPort), galbemexId, galbemexPassword)
                 If strReturn <> "" Then
-                    RALLAVIK.UI.General.UserMessage.ShowError("Feil ved sending til HELFO" & vbNewLine & strReturn)
+                    OPUS.UI.General.UserMessage.ShowError("Feil ved sending til HELFO" & vbNewLine & strReturn)
                     success = False
                 End If
             ElseIf BNum(setting.Value) = 2 Then
-                _galbemexSettings = _rallavikSettings.GetSettingGroup(RALLAVIK.Global.SettingStructureType.CommunicateSykMeldSettings)
+                _galbemexSettings = _rallavikSettings.GetSettingGroup(OPUS.Global.SettingStructureType.CommunicateSykMeldSettings)
                 setting = _galbemexSettings(0)
                 ' A blank endpoint opens the settings form once and then reads the group again.
                 If setting.IsValueEmpty Or setting.Value = "" Then
-                    RALLAVIK.UI.General.UserMessage.ShowInformation("Innstillinger for Communicate web service ikke satt." & vbNewLine & "Innstillinger vil vises nå.")
+                    OPUS.UI.General.UserMessage.ShowInformation("Innstillinger for Communicate web service ikke satt." & vbNewLine & "Innstillinger vil vises nå.")
                     Dim frm As New frm_Settings
                     frm.ShowDialog()
-                    _galbemexSettings = _rallavikSettings.GetSettingGroup(RALLAVIK.Global.SettingStructureType.CommunicateSykMeldSettings)
+                    _galbemexSettings = _rallavikSettings.GetSettingGroup(OPUS.Global.SettingStructureType.CommunicateSykMeldSettings)
                     setting = _galbemexSettings(0)
                     If setting.IsValueEmpty Or setting.Value = "" Then
-                        RALLAVIK.UI.General.UserMessage.ShowError("Innstillinger ikke angitt, sending avbrytes!")
+                        OPUS.UI.General.UserMessage.ShowError("Innstillinger ikke angitt, sending avbrytes!")
                         success = False
                     End If
                 End If
@@ -1783,18 +1783,18 @@ Public Class Sykemelding
                 Try
                     Client.TransferMessage(helfoService)
                 Catch ex As Exception
-                    RALLAVIK.UI.General.UserMessage.ShowError("Feil ved sending!" & vbNewLine & vbNewLine & ex.ToString())
+                    OPUS.UI.General.UserMessage.ShowError("Feil ved sending!" & vbNewLine & vbNewLine & ex.ToString())
                     success = False
                 End Try
             End If
 
         Catch ex As Exception
-            RALLAVIK.UI.General.UserMessage.ShowError("Feil ved sending!" & vbNewLine & vbNewLine & ex.ToString())
+            OPUS.UI.General.UserMessage.ShowError("Feil ved sending!" & vbNewLine & vbNewLine & ex.ToString())
             success = False
         End Try
 
         If success Then
-            RALLAVIK.UI.General.UserMessage.ShowInformation("Sykemelding sendt til HELFO.")
+            OPUS.UI.General.UserMessage.ShowInformation("Sykemelding sendt til HELFO.")
         End If
 
         Return success
@@ -2167,7 +2167,7 @@ Public Class Sykemelding
             Else
                 ' An ICD-10 code missing from the local table is sent only if the user agrees.
                 ' Answering No makes the whole certificate build return False.
-                If RALLAVIK.UI.General.UserMessage.ShowQuestion("ICD-10 koden ble ikke funnet i databasen. Send den likevel?") <> DialogResult.Yes Then Return False
+                If OPUS.UI.General.UserMessage.ShowQuestion("ICD-10 koden ble ikke funnet i databasen. Send den likevel?") <> DialogResult.Yes Then Return False
                 xmlMsgDoc.AddAttribute("DN", diagnosis)
                 xmlMsgDoc.AddAttribute("S", GetSForKodeSystem(codeSystem))
                 xmlMsgDoc.AddAttribute("V", code)

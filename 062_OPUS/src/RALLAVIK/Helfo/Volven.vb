@@ -1,4 +1,4 @@
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 
 ''' <summary>
 ''' Holds the fixed code lists as public ArrayLists that the constructor fills, so every Volven

@@ -5,11 +5,11 @@ Imports ADODB.CursorTypeEnum
 Imports ADODB.LockTypeEnum
 Imports RALLAVIK.Helfo.cls_HELFO
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 Partial Public Class cls_HELFO
 
     '' Regning Type 14, Egen behandling
-    Function SkrivNoTrygdSkjema18(ByVal BehandlerKrav As BehandlerKravHandler, jrID As Integer, PrintRpt As Boolean, InsuranceSystem As RallavikNInsuranceSystem, _
+    Function SkrivNoTrygdSkjema18(ByVal BehandlerKrav As BehandlerKravHandler, jrID As Integer, PrintRpt As Boolean, InsuranceSystem As OpusNInsuranceSystem, _
                                  Optional bForce As Boolean = False, Optional ByVal _kredit As Boolean = False _
                                  )
 
@@ -35,8 +35,8 @@ Partial Public Class cls_HELFO
         Dim avtaltebeh As Boolean
         Dim henvtrygdek As String
         Dim TREID As Long
-        Dim aRegType As cls_HELFO.RallavikNRefType15
-        Dim aRefusion As cls_HELFO.RallavikNRefusion
+        Dim aRegType As cls_HELFO.OpusNRefType15
+        Dim aRefusion As cls_HELFO.OpusNRefusion
 
         Dim SkriverDiagNo As Boolean
 
@@ -48,7 +48,7 @@ Partial Public Class cls_HELFO
 
         Dim RS1 As ADODB.Recordset, Where1 As String
         Dim SosMod As Boolean = False
-        Dim SosRef As cls_HELFO.RallavikNRefusion
+        Dim SosRef As cls_HELFO.OpusNRefusion
         Dim ssmA_OrthRef As String = Nothing
         Dim ssmA_OrthRefProsent As String = Nothing
         Dim ssmA_OrthRefTeks As String = Nothing
@@ -61,7 +61,7 @@ Partial Public Class cls_HELFO
         '' Pasienten har fri behandling, pga. alder, uhelde, etc.
         Dim PatientFrisk As Boolean = False
         Dim Direkteoppgjor As Boolean
-        Dim aREFTYPE As cls_HELFO.RallavikNRefType15
+        Dim aREFTYPE As cls_HELFO.OpusNRefType15
         Dim iRefMode As Integer
 
         '---- for å få med totalsum i TAKSTpart
@@ -227,7 +227,7 @@ Partial Public Class cls_HELFO
 
                     ' The sibling discount mark S is set only for an ortho record with 60 or 90
                     ' percent refund.
-                    If amnd = True AndAlso (aRefusion = RALLAVIK.Helfo.cls_HELFO.RallavikNRefusion.Ref60 Or aRefusion = RALLAVIK.Helfo.cls_HELFO.RallavikNRefusion.Ref90) Then
+                    If amnd = True AndAlso (aRefusion = OPUS.Helfo.cls_HELFO.OpusNRefusion.Ref60 Or aRefusion = OPUS.Helfo.cls_HELFO.OpusNRefusion.Ref90) Then
                         ssmA_OrthRef = "S" '
                         ssmA_OrthRefTeks = "Søskenmoderasjon"
                     End If
@@ -274,20 +274,20 @@ Partial Public Class cls_HELFO
                         aREFTYPE = BNum(RS.Fields("Regningtype").Value)
                         iRefMode = BNum(RS.Fields("RefusjonOrto").Value)
 
-                        If aREFTYPE = cls_HELFO.RallavikNRefType15.Bitt Then
+                        If aREFTYPE = cls_HELFO.OpusNRefType15.Bitt Then
                             ' The bill's RefusjonOrto can switch the ortho refund on when the
                             ' patient record did not.
                             If amnd = False And iRefMode > 0 Then
                                 amnd = True
                                 aRefusion = iRefMode
                                 'Søskenmoderering - (Telles fra og med den 60% eller 90% refusjon i regningen ) 
-                                If aRefusion = RALLAVIK.Helfo.cls_HELFO.RallavikNRefusion.Ref60 Or aRefusion = RALLAVIK.Helfo.cls_HELFO.RallavikNRefusion.Ref90 Then
+                                If aRefusion = OPUS.Helfo.cls_HELFO.OpusNRefusion.Ref60 Or aRefusion = OPUS.Helfo.cls_HELFO.OpusNRefusion.Ref90 Then
                                     ssmA_OrthRef = "S"
                                     ssmA_OrthRefTeks = "Søskenmoderasjon"
                                 End If
                             End If
 
-                            If amnd = True And (Not aRefusion = RALLAVIK.Helfo.cls_HELFO.RallavikNRefusion.Ref60 Or Not aRefusion = RALLAVIK.Helfo.cls_HELFO.RallavikNRefusion.Ref90) Then
+                            If amnd = True And (Not aRefusion = OPUS.Helfo.cls_HELFO.OpusNRefusion.Ref60 Or Not aRefusion = OPUS.Helfo.cls_HELFO.OpusNRefusion.Ref90) Then
                                 'Ny skret suffix !!!!
                                 Select Case iRefMode
                                     ' RefusjonOrto 4 or 5 replaces the refund set from the patient
@@ -295,7 +295,7 @@ Partial Public Class cls_HELFO
                                     Case 4, 5  'Yes - Med Suffix 4="A" - 5="B"
                                         aRefusion = iRefMode
                                         'Søskenmoderasjon - Telles fra og med den første der søskenmoderasjon er benyttet
-                                        If aRefusion = RALLAVIK.Helfo.cls_HELFO.RallavikNRefusion.Ref60 Or aRefusion = RALLAVIK.Helfo.cls_HELFO.RallavikNRefusion.Ref90 Then
+                                        If aRefusion = OPUS.Helfo.cls_HELFO.OpusNRefusion.Ref60 Or aRefusion = OPUS.Helfo.cls_HELFO.OpusNRefusion.Ref90 Then
                                             ssmA_OrthRef = "S"
                                             ssmA_OrthRefTeks = "Søskenmoderasjon"
                                         End If
@@ -308,11 +308,11 @@ Partial Public Class cls_HELFO
                             ' Any bill type other than Bitt clears the ortho flag and sets the
                             ' refund to Ref0.
                             amnd = False
-                            aRefusion = RALLAVIK.Helfo.cls_HELFO.RallavikNRefusion.Ref0
+                            aRefusion = OPUS.Helfo.cls_HELFO.OpusNRefusion.Ref0
                         End If
 
                         '' Legg til refusjonen til teksten..
-                        If Not aREFTYPE <> cls_HELFO.RallavikNRefType15.Bitt Then regtype = regtype & " - " & SettRefProsent(BNum(RS.Fields("RefusjonOrto").Value)) & "%"
+                        If Not aREFTYPE <> cls_HELFO.OpusNRefType15.Bitt Then regtype = regtype & " - " & SettRefProsent(BNum(RS.Fields("RefusjonOrto").Value)) & "%"
 
                         Dim DirekteGiro As Boolean, HPR_Nr As String, DelOppNr As Double = 0
                         Dim Text3 As String
@@ -341,7 +341,7 @@ Partial Public Class cls_HELFO
 
                     Dim ii As Long
 
-                    Dim HelfoMode As cls_HELFO.RallavikNRefType15 = aREFTYPE
+                    Dim HelfoMode As cls_HELFO.OpusNRefType15 = aREFTYPE
 
                     ' Slots in TxtTA used here: 0 running number, 1 treatment date, 4 rate code, 5
                     ' fee, 6 refund, 7 patient share, 8 count, 11 Refusjon value for rate 501.
@@ -362,7 +362,7 @@ Partial Public Class cls_HELFO
                             ' A Refusjon value of 75 or more switches the line to TUFKjort, and
                             ' the amount above 75 is kept as PasAntBeh, e.g. 78 gives 3.
                             PasAntBeh = RS1.Fields("Refusjon").Value - 75
-                            HelfoMode = cls_HELFO.RallavikNRefType15.TUFKjort 'TUF
+                            HelfoMode = cls_HELFO.OpusNRefType15.TUFKjort 'TUF
 
                         End If
 
@@ -434,7 +434,7 @@ Partial Public Class cls_HELFO
 
                         '31.01.2014 - B bør ikke være NULL, Rapporteres korrekt med CodeX !!!
                         '20.02.2014
-                        If HelfoMode = cls_HELFO.RallavikNRefType15.Bitt Then
+                        If HelfoMode = cls_HELFO.OpusNRefType15.Bitt Then
                             'HF Part = Blir om mulig dekket av HF
                             If Direkteoppgjor Then
                                 ' Direct settlement takes FKHon, otherwise FKHon1. The same choice
@@ -444,7 +444,7 @@ Partial Public Class cls_HELFO
                                 TxtTA(5) = BNum(RS1.Fields("FKHon1").Value)
                             End If
 
-                        ElseIf HelfoMode = cls_HELFO.RallavikNRefType15.BittF And iRefMode = 100 Then
+                        ElseIf HelfoMode = cls_HELFO.OpusNRefType15.BittF And iRefMode = 100 Then
                             '      Kun HF-Part rapporteres ikke Bpart som er 0 her denne berier krever løsning
                             'Ved ingen refusjon skjer sammenblanding av verdier...
                             If Direkteoppgjor Then
@@ -453,7 +453,7 @@ Partial Public Class cls_HELFO
                                 TxtTA(5) = BNum(RS1.Fields("FKHon1").Value)
                             End If
 
-                        ElseIf HelfoMode = cls_HELFO.RallavikNRefType15.BittF And iRefMode <> 100 Then
+                        ElseIf HelfoMode = cls_HELFO.OpusNRefType15.BittF And iRefMode <> 100 Then
                             '      Kun HF-Part rapporteres ikke Bpart som er 0 her denne berier krever løsning
                             'Ved ingen refusjon skjer sammenblanding av verdier...
                             TxtTA(5) = BNum(RS1.Fields("FKHon2").Value)
@@ -466,13 +466,13 @@ Partial Public Class cls_HELFO
 
                                     If BNum(TxtTA(5)) < BNum(RS1.Fields("RefHon").Value) Then
                                         'RefHon
-                                        If RS1.Fields("Refusjon").Value = cls_HELFO.RallavikNRefusion.Ref50 Then
+                                        If RS1.Fields("Refusjon").Value = cls_HELFO.OpusNRefusion.Ref50 Then
                                             TxtTA(6) = BNum(RS1.Fields("FKHon").Value)
                                         Else
                                             TxtTA(6) = BNum(RS1.Fields("FKHon").Value)
                                         End If
                                     Else
-                                        If RS1.Fields("Refusjon").Value = cls_HELFO.RallavikNRefusion.Ref50 Then
+                                        If RS1.Fields("Refusjon").Value = cls_HELFO.OpusNRefusion.Ref50 Then
                                             ' 50 percent refund halves the rate times the count,
                                             ' e.g. RefHon 300 with count 2 gives 300. Any other
                                             ' refund takes the full rate times the count.
@@ -490,11 +490,11 @@ Partial Public Class cls_HELFO
 
                             End If
 
-                        ElseIf HelfoMode = cls_HELFO.RallavikNRefType15.PerioB Or HelfoMode = cls_HELFO.RallavikNRefType15.MAIKrK Or HelfoMode = cls_HELFO.RallavikNRefType15.MAIKrT Or HelfoMode = cls_HELFO.RallavikNRefType15.Attrisjon _
-                            Or HelfoMode = cls_HELFO.RallavikNRefType15.Hypo Or HelfoMode = cls_HELFO.RallavikNRefType15.Allergi Or HelfoMode = cls_HELFO.RallavikNRefType15.TannskadeA Or HelfoMode = cls_HELFO.RallavikNRefType15.RøntgenLege Then
+                        ElseIf HelfoMode = cls_HELFO.OpusNRefType15.PerioB Or HelfoMode = cls_HELFO.OpusNRefType15.MAIKrK Or HelfoMode = cls_HELFO.OpusNRefType15.MAIKrT Or HelfoMode = cls_HELFO.OpusNRefType15.Attrisjon _
+                            Or HelfoMode = cls_HELFO.OpusNRefType15.Hypo Or HelfoMode = cls_HELFO.OpusNRefType15.Allergi Or HelfoMode = cls_HELFO.OpusNRefType15.TannskadeA Or HelfoMode = cls_HELFO.OpusNRefType15.RøntgenLege Then
 
                             'HF Part - Go case only... .
-                            If HelfoMode = cls_HELFO.RallavikNRefType15.PerioB Then
+                            If HelfoMode = cls_HELFO.OpusNRefType15.PerioB Then
 
                                 'Refusjon skal ikke tilgdele noe i PerioB behandlingen
                                 TxtTA(7) = 0
@@ -513,13 +513,13 @@ Partial Public Class cls_HELFO
                                 If PatientFrisk Then
                                     If BNum(TxtTA(5)) < BNum(RS1.Fields("RefHon").Value) Then
                                         'RefHon
-                                        If RS1.Fields("Refusjon").Value = cls_HELFO.RallavikNRefusion.Ref50 Then
+                                        If RS1.Fields("Refusjon").Value = cls_HELFO.OpusNRefusion.Ref50 Then
                                             TxtTA(6) = Decimal.Round(BNum(RS1.Fields("FKHon").Value * BNum(TxtTA(8))))
                                         Else
                                             TxtTA(6) = BNum(RS1.Fields("FKHon").Value) * BNum(TxtTA(8))
                                         End If
                                     Else
-                                        If RS1.Fields("Refusjon").Value = cls_HELFO.RallavikNRefusion.Ref50 Then
+                                        If RS1.Fields("Refusjon").Value = cls_HELFO.OpusNRefusion.Ref50 Then
                                             TxtTA(6) = Decimal.Round(BNum(RS1.Fields("FKHon2").Value) * BNum(TxtTA(8)))
                                         Else
                                             TxtTA(6) = BNum(RS1.Fields("FKHon2").Value) * BNum(TxtTA(8))
@@ -528,13 +528,13 @@ Partial Public Class cls_HELFO
                                 Else
                                     If BNum(TxtTA(5)) < BNum(RS1.Fields("RefHon").Value) Then
                                         'RefHon
-                                        If RS1.Fields("Refusjon").Value = cls_HELFO.RallavikNRefusion.Ref50 Then
+                                        If RS1.Fields("Refusjon").Value = cls_HELFO.OpusNRefusion.Ref50 Then
                                             TxtTA(6) = Decimal.Round((BNum(RS1.Fields("RefHon").Value) * BNum(TxtTA(8))) / 2)
                                         Else
                                             TxtTA(6) = BNum(RS1.Fields("FKHon").Value)
                                         End If
                                     Else
-                                        If RS1.Fields("Refusjon").Value = cls_HELFO.RallavikNRefusion.Ref50 Then
+                                        If RS1.Fields("Refusjon").Value = cls_HELFO.OpusNRefusion.Ref50 Then
                                             TxtTA(6) = Decimal.Round((BNum(RS1.Fields("RefHon").Value) * BNum(TxtTA(8))) / 2)
                                         Else
                                             TxtTA(6) = BNum(RS1.Fields("RefHon").Value) * BNum(TxtTA(8))
@@ -545,7 +545,7 @@ Partial Public Class cls_HELFO
                                 ' Without direct settlement, 50 percent refund is half of RefHon
                                 ' times the count, rounded. For example, RefHon 255 with count 1
                                 ' gives 127.5, which rounds to 128.
-                                If RS1.Fields("Refusjon").Value = cls_HELFO.RallavikNRefusion.Ref50 Then
+                                If RS1.Fields("Refusjon").Value = cls_HELFO.OpusNRefusion.Ref50 Then
                                     TxtTA(6) = Decimal.Round((BNum(RS1.Fields("RefHon").Value) * BNum(TxtTA(8))) / 2)
                                 Else
                                     If TxtTA(5) < BNum(RS1.Fields("RefHon").Value) Then
@@ -557,7 +557,7 @@ Partial Public Class cls_HELFO
                                 End If
                             End If
 
-                        ElseIf HelfoMode = cls_HELFO.RallavikNRefType15.TUFKjort Then
+                        ElseIf HelfoMode = cls_HELFO.OpusNRefType15.TUFKjort Then
                             If Direkteoppgjor Then
                                 ' TUFKjort lines put the whole fee on the user and claim no
                                 ' refund.
@@ -593,7 +593,7 @@ Partial Public Class cls_HELFO
                             ' With 50 percent refund both parts are rounded before subtracting,
                             ' e.g. 800.40 and 400.20 give 800 - 400 = 400. Decimal.Round rounds
                             ' halves to the even number.
-                            If RS1.Fields("Refusjon").Value = cls_HELFO.RallavikNRefusion.Ref50 Then
+                            If RS1.Fields("Refusjon").Value = cls_HELFO.OpusNRefusion.Ref50 Then
                                 TxtTA(7) = Decimal.Subtract(Decimal.Round(BNum(TxtTA(5))), Decimal.Round(CDec(BNum(TxtTA(6)))))
                             Else
                                 TxtTA(7) = BNum(TxtTA(5)) - BNum(TxtTA(6))
@@ -620,7 +620,7 @@ Partial Public Class cls_HELFO
                                         TxtTA(5) = 0
 
                                         If Direkteoppgjor Then
-                                            If HelfoMode = cls_HELFO.RallavikNRefType15.PerioB Then
+                                            If HelfoMode = cls_HELFO.OpusNRefType15.PerioB Then
                                                 'Refusjon skal ikke tilgdele noe i PerioB behandlingen
                                                 TxtTA(7) = 0
                                             Else
@@ -632,7 +632,7 @@ Partial Public Class cls_HELFO
 
                                         Else
                                             TxtTA(6) = BNum(RS1.Fields("FKHon2").Value) / 100 * 80
-                                            If HelfoMode = cls_HELFO.RallavikNRefType15.PerioB Then
+                                            If HelfoMode = cls_HELFO.OpusNRefType15.PerioB Then
                                                 'Refusjon skal ikke tilgdele noe i PerioB behandlingen
                                                 TxtTA(7) = 0
                                             Else
@@ -649,7 +649,7 @@ Partial Public Class cls_HELFO
                                         'RefHon
                                         TxtTA(5) = 0
                                         TxtTA(6) = BNum(RS1.Fields("FKHon2").Value) / 100 * 80
-                                        If HelfoMode = cls_HELFO.RallavikNRefType15.PerioB Then
+                                        If HelfoMode = cls_HELFO.OpusNRefType15.PerioB Then
                                             'Refusjon skal ikke tilgdele noe i PerioB behandlingen
                                             TxtTA(7) = 0
                                         Else
@@ -663,7 +663,7 @@ Partial Public Class cls_HELFO
                                     'RefHon
                                     TxtTA(5) = 0
                                     TxtTA(6) = BNum(RS1.Fields("FKHon2").Value) / 100 * 80
-                                    If HelfoMode = cls_HELFO.RallavikNRefType15.PerioB Then
+                                    If HelfoMode = cls_HELFO.OpusNRefType15.PerioB Then
                                         'Refusjon skal ikke tilgdele noe i PerioB behandlingen
                                         TxtTA(7) = 0
                                     Else
@@ -675,7 +675,7 @@ Partial Public Class cls_HELFO
                             ElseIf mod_Misc.IsFrikortRef15(HelfoMode, "") Then
 
                                 If PatientFrisk = True Then
-                                    If HelfoMode = cls_HELFO.RallavikNRefType15.PerioB Then
+                                    If HelfoMode = cls_HELFO.OpusNRefType15.PerioB Then
                                         'Refusjon skal ikke tilgdele noe i PerioB behandlingen
                                         TxtTA(7) = 0
                                     Else
@@ -692,14 +692,14 @@ Partial Public Class cls_HELFO
                             Else
 
                                 If Direkteoppgjor Then
-                                    If HelfoMode = cls_HELFO.RallavikNRefType15.TUF OrElse HelfoMode = cls_HELFO.RallavikNRefType15.TUFKjort Then
+                                    If HelfoMode = cls_HELFO.OpusNRefType15.TUF OrElse HelfoMode = cls_HELFO.OpusNRefType15.TUFKjort Then
                                         TxtTA(6) = 0
                                         TxtTA(5) = BNum(RS1.Fields("FKHon").Value)
                                     Else
                                         TxtTA(5) = BNum(RS1.Fields("FKHon").Value)
                                         TxtTA(6) = 0
                                     End If
-                                ElseIf HelfoMode = cls_HELFO.RallavikNRefType15.TUF OrElse HelfoMode = cls_HELFO.RallavikNRefType15.TUFKjort Then
+                                ElseIf HelfoMode = cls_HELFO.OpusNRefType15.TUF OrElse HelfoMode = cls_HELFO.OpusNRefType15.TUFKjort Then
                                     TxtTA(6) = 0
                                     TxtTA(5) = BNum(RS1.Fields("FKHon1").Value)
                                 Else
@@ -715,7 +715,7 @@ Partial Public Class cls_HELFO
                         ' These rules run after the generic split and the 423/504 pass, so they
                         ' override both for the listed bill types and codes.
                         Select Case HelfoMode ' iRefMode finnes ikke i første del av 2014
-                            Case cls_HELFO.RallavikNRefType15.PRIVB, cls_HELFO.RallavikNRefType15.TUF
+                            Case cls_HELFO.OpusNRefType15.PRIVB, cls_HELFO.OpusNRefType15.TUF
 
                                 Select Case TxtTA(4)
                                     Case "201", "202", "203", "204", "210", "211", "212", "301", "302", "303", "304", "306"
@@ -724,15 +724,15 @@ Partial Public Class cls_HELFO
                                         TxtTA(6) = BNum(RS1.Fields("FKHon").Value)
                                 End Select
 
-                            Case cls_HELFO.RallavikNRefType15.PerioB, cls_HELFO.RallavikNRefType15.PerioA
+                            Case cls_HELFO.OpusNRefType15.PerioB, cls_HELFO.OpusNRefType15.PerioA
                                 ' For Perio bills, rates 705-707 lose their patient share only
                                 ' under PerioA. Other rates except 423 lose it only under PerioB.
                                 If TxtTA(4) <> "423" Then
                                     '04.09.2015
                                     If TxtTA(4) = "705" Or TxtTA(4) = "706" Or TxtTA(4) = "707" Then
-                                        If HelfoMode = cls_HELFO.RallavikNRefType15.PerioA Then TxtTA(7) = 0
+                                        If HelfoMode = cls_HELFO.OpusNRefType15.PerioA Then TxtTA(7) = 0
                                     Else
-                                        If HelfoMode <> cls_HELFO.RallavikNRefType15.PerioA Then TxtTA(7) = 0
+                                        If HelfoMode <> cls_HELFO.OpusNRefType15.PerioA Then TxtTA(7) = 0
                                     End If
                                 End If
 
@@ -761,7 +761,7 @@ Partial Public Class cls_HELFO
                                     End If
                                 End If
 
-                            Case cls_HELFO.RallavikNRefType15.SAMK
+                            Case cls_HELFO.OpusNRefType15.SAMK
                                 'Legges til privatfaktura eller HELs...
                                 If TxtTA(4) = "705" Or TxtTA(4) = "706" Or TxtTA(4) = "707" Then
                                     TxtTA(7) = 0
@@ -785,9 +785,9 @@ Partial Public Class cls_HELFO
                         If mod_Misc.IsRefTakst17(HelfoMode) Then
                             If PatientFrisk = True Then
                                 sumBeloep = sumBeloep + BNum(TxtTA(5))
-                            ElseIf HelfoMode = cls_HELFO.RallavikNRefType15.BittF And iRefMode = 100 Then
+                            ElseIf HelfoMode = cls_HELFO.OpusNRefType15.BittF And iRefMode = 100 Then
                                 sumBeloep = sumBeloep + BNum(TxtTA(5))
-                            ElseIf HelfoMode = cls_HELFO.RallavikNRefType15.BittF And iRefMode <> 100 Then
+                            ElseIf HelfoMode = cls_HELFO.OpusNRefType15.BittF And iRefMode <> 100 Then
                                 sumBeloep = sumBeloep + BNum(TxtTA(6))
                             Else
                                 sumBeloep = sumBeloep + BNum(TxtTA(6))
@@ -800,7 +800,7 @@ Partial Public Class cls_HELFO
                         ' rebygging av sumBeloepfunksjon
                         ' don't add Frivillige prisposter
                         ' ==============================
-                        If (PatientFrisk) AndAlso HelfoMode <> cls_HELFO.RallavikNRefType15.BittF Then
+                        If (PatientFrisk) AndAlso HelfoMode <> cls_HELFO.OpusNRefType15.BittF Then
                             ' Free-card patients also get the patient share added to sumBeloep,
                             ' except for BittF. For example, fee 500 and patient share 0.40 add
                             ' 500.40.
@@ -817,12 +817,12 @@ Partial Public Class cls_HELFO
 
                     If Not mod_Misc.IsRefTakst17(HelfoMode) Then TkFrTot = 0
 
-                    If HelfoMode = cls_HELFO.RallavikNRefType15.PerioB Or HelfoMode = cls_HELFO.RallavikNRefType15.PRIVB Or HelfoMode = cls_HELFO.RallavikNRefType15.TUF Or HelfoMode = cls_HELFO.RallavikNRefType15.ForebyggendeB _
-                        Or HelfoMode = cls_HELFO.RallavikNRefType15.RøntgenSpes Or HelfoMode = cls_HELFO.RallavikNRefType15.RøntgenLege Then
+                    If HelfoMode = cls_HELFO.OpusNRefType15.PerioB Or HelfoMode = cls_HELFO.OpusNRefType15.PRIVB Or HelfoMode = cls_HELFO.OpusNRefType15.TUF Or HelfoMode = cls_HELFO.OpusNRefType15.ForebyggendeB _
+                        Or HelfoMode = cls_HELFO.OpusNRefType15.RøntgenSpes Or HelfoMode = cls_HELFO.OpusNRefType15.RøntgenLege Then
                         TkFrTot = 0
                     End If
 
-                    If HelfoMode = cls_HELFO.RallavikNRefType15.BittF Then
+                    If HelfoMode = cls_HELFO.OpusNRefType15.BittF Then
                         TkFrTot = 0
                     End If
 
@@ -851,7 +851,7 @@ Partial Public Class cls_HELFO
                         ' Under IS2018 a claim without teeth still gets the jaw entries of
                         ' Region(0). Other systems send no teeth then.
                         Select Case InsuranceSystem
-                            Case RallavikNInsuranceSystem.IS2018
+                            Case OpusNInsuranceSystem.IS2018
                                 Regioner = Region(0)
                                 For ii = 0 To Regioner.Count - 1
                                     Teta = Regioner.Item(ii)
@@ -875,7 +875,7 @@ Partial Public Class cls_HELFO
                     For ii = 0 To TannMap.Count - 1
 
                         Select Case InsuranceSystem
-                            Case RallavikNInsuranceSystem.IS2018
+                            Case OpusNInsuranceSystem.IS2018
                                 Dim t As String() = DirectCast(TannMap.Item(ii), String())
                                 ' Teeth are sent as tooth number plus surface with the third
                                 ' element as a second value. Jaw entries are sent as first and

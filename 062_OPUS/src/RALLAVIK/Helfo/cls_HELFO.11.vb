@@ -15,7 +15,7 @@ Imports Rallavik.BusinessLogic.Krav.W2
 
 
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 Partial Public Class cls_HELFO
 
 
@@ -25,7 +25,7 @@ Partial Public Class cls_HELFO
     ''' Any exception makes the method return Nothing, so callers must check for it.
     ''' </summary>
     Public Function SkrivNoTrygdSkjema19(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, _
-                                          ByVal InsuranceSystem As RallavikNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False) As Object
+                                          ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False) As Object
         Try
 
             Dim DebugCounter As Long
@@ -59,7 +59,7 @@ Partial Public Class cls_HELFO
             ' /* ORTHO */
             ' Advarsel - moderasjon for søsken
             Dim OrthoMaxRef As Boolean
-            Dim sOrthoMaxRef As cls_HELFO.RallavikNRefusion
+            Dim sOrthoMaxRef As cls_HELFO.OpusNRefusion
             ' /* ORTHO */
 
             Dim bFKREgning As Boolean
@@ -95,7 +95,7 @@ Partial Public Class cls_HELFO
             Dim PasTannlege As String
             Dim FrikortTK As String
 
-            Dim RefType As cls_HELFO.RallavikNRefType15
+            Dim RefType As cls_HELFO.OpusNRefType15
             Dim Refusjonering As Integer
 
             If jrID > 0 Then
@@ -235,8 +235,8 @@ Partial Public Class cls_HELFO
                     If OrthoMaxRef Then
                         ' Category "S" is set only for the Ref60 and Ref90 levels. Any other level
                         ' leaves the category and text as Nothing.
-                        If sOrthoMaxRef = RallavikNRefusion.Ref60 Or _
-                            sOrthoMaxRef = RallavikNRefusion.Ref90 Then
+                        If sOrthoMaxRef = OpusNRefusion.Ref60 Or _
+                            sOrthoMaxRef = OpusNRefusion.Ref90 Then
                             OrthoMaxKategori = "S"
                             OrthoMaxTekst = "Søskenmoderasjon"
                         End If
@@ -287,7 +287,7 @@ Partial Public Class cls_HELFO
 
                         Refusjonering = CInt(BNum(rcJR.Fields("RefusjonOrto").Value))
 
-                        If RefType = RallavikNRefType15.Bitt Then
+                        If RefType = OpusNRefType15.Bitt Then
                             ' For Bitt bills the RefusjonOrto value from the bill is used when the
                             ' patient record gave no ortho level.
                             If Not OrthoMaxRef And Refusjonering > 0 Then
@@ -295,8 +295,8 @@ Partial Public Class cls_HELFO
                                 OrthoMaxRef = True
                                 sOrthoMaxRef = Refusjonering
 
-                                If sOrthoMaxRef = cls_HELFO.RallavikNRefusion.Ref60 Or _
-                                    sOrthoMaxRef = cls_HELFO.RallavikNRefusion.Ref90 Then
+                                If sOrthoMaxRef = cls_HELFO.OpusNRefusion.Ref60 Or _
+                                    sOrthoMaxRef = cls_HELFO.OpusNRefusion.Ref90 Then
                                     OrthoMaxKategori = "S"
                                     OrthoMaxTekst = "Søskenmoderasjon"
                                 End If
@@ -304,21 +304,21 @@ Partial Public Class cls_HELFO
 
                             End If
 
-                            If OrthoMaxRef AndAlso (Not (sOrthoMaxRef = cls_HELFO.RallavikNRefusion.Ref60) Or Not (sOrthoMaxRef = cls_HELFO.RallavikNRefusion.Ref90)) AndAlso (Refusjonering = 4 Or Refusjonering = 5) Then
+                            If OrthoMaxRef AndAlso (Not (sOrthoMaxRef = cls_HELFO.OpusNRefusion.Ref60) Or Not (sOrthoMaxRef = cls_HELFO.OpusNRefusion.Ref90)) AndAlso (Refusjonering = 4 Or Refusjonering = 5) Then
                                 sOrthoMaxRef = Refusjonering
 
-                                If sOrthoMaxRef = cls_HELFO.RallavikNRefusion.Ref60 Or _
-                                    sOrthoMaxRef = cls_HELFO.RallavikNRefusion.Ref90 Then
+                                If sOrthoMaxRef = cls_HELFO.OpusNRefusion.Ref60 Or _
+                                    sOrthoMaxRef = cls_HELFO.OpusNRefusion.Ref90 Then
                                     OrthoMaxKategori = "S"
                                     OrthoMaxTekst = "Søskenmoderasjon"
                                 End If
                             End If
                         Else
                             OrthoMaxRef = False
-                            sOrthoMaxRef = cls_HELFO.RallavikNRefusion.Ref0
+                            sOrthoMaxRef = cls_HELFO.OpusNRefusion.Ref0
                         End If
 
-                        If RefType = RallavikNRefType15.Bitt Then
+                        If RefType = OpusNRefType15.Bitt Then
                             AarsakTilRefusjon = AarsakTilRefusjon & _
                                                 " - " & SettRefProsent(BNum(rcJR.Fields("RefusjonOrto").Value)) & _
                                                 "%"
@@ -366,7 +366,7 @@ Partial Public Class cls_HELFO
                         ' handled as TUFKjort.
                         If BNum(rcJR.Fields("Refusjon").Value) >= 75 Then
                             UtBets = rcJR.Fields("Refusjon").Value - 75
-                            RefType = RallavikNRefType15.TUFKjort
+                            RefType = OpusNRefType15.TUFKjort
                         End If
 
 
@@ -437,7 +437,7 @@ Partial Public Class cls_HELFO
                             djrRow(8) = 1
                         End If
 
-                        If RefType = RallavikNRefType15.Bitt Then
+                        If RefType = OpusNRefType15.Bitt Then
 
                             ' DirekteOpp selects the FKHon column. Otherwise FKHon1 is used. The
                             ' same choice recurs in the branches below.
@@ -447,14 +447,14 @@ Partial Public Class cls_HELFO
                                 djrRow(5) = BNum(rcJR.Fields("FKHon1").Value)
                             End If
 
-                        ElseIf RefType = RallavikNRefType15.BittF And Refusjonering = 100 Then
+                        ElseIf RefType = OpusNRefType15.BittF And Refusjonering = 100 Then
                             If DirekteOpp Then
                                 djrRow(5) = BNum(rcJR.Fields("FKHon").Value)
                             Else
                                 djrRow(5) = BNum(rcJR.Fields("FKHon1").Value)
                             End If
 
-                        ElseIf RefType = RallavikNRefType15.BittF And Not Refusjonering = 100 Then
+                        ElseIf RefType = OpusNRefType15.BittF And Not Refusjonering = 100 Then
 
                             djrRow(5) = BNum(rcJR.Fields("FKHon2").Value)
 
@@ -463,13 +463,13 @@ Partial Public Class cls_HELFO
                                 If bFKREgning Then
 
                                     If BNum(djrRow(5)) < BNum(rcJR.Fields("RefHon").Value) Then
-                                        If rcJR.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             djrRow(6) = BNum(rcJR.Fields("FKHon").Value)
                                         Else
                                             djrRow(6) = BNum(rcJR.Fields("FKHon").Value)
                                         End If
                                     Else
-                                        If rcJR.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             ' Ref50 halves the refund. Example: RefHon 400 times
                                             ' count 2, divided by 2, gives 400.
                                             djrRow(6) = BNum(rcJR.Fields("RefHon").Value) * BNum(djrRow(8)) / 2
@@ -484,12 +484,12 @@ Partial Public Class cls_HELFO
                                 djrRow(6) = BNum(rcJR.Fields("FKHon1").Value)
                             End If
 
-                        ElseIf RefType = RallavikNRefType15.PerioA Or RefType = RallavikNRefType15.PerioB Or _
-                                    RefType = RallavikNRefType15.Attrisjon Or RefType = RallavikNRefType15.Hypo Or _
-                                    RefType = RallavikNRefType15.Allergi Or RefType = RallavikNRefType15.TannskadeA Or _
-                                    RefType = RallavikNRefType15.RøntgenLege Then
+                        ElseIf RefType = OpusNRefType15.PerioA Or RefType = OpusNRefType15.PerioB Or _
+                                    RefType = OpusNRefType15.Attrisjon Or RefType = OpusNRefType15.Hypo Or _
+                                    RefType = OpusNRefType15.Allergi Or RefType = OpusNRefType15.TannskadeA Or _
+                                    RefType = OpusNRefType15.RøntgenLege Then
 
-                            If RefType = RallavikNRefType15.PerioB Then
+                            If RefType = OpusNRefType15.PerioB Then
                                 djrRow(7) = 0
                             Else
                                 ' The share starts as the fractional part left after rounding.
@@ -506,7 +506,7 @@ Partial Public Class cls_HELFO
                                 If bFKREgning Then
 
                                     If BNum(djrRow(5)) < BNum(rcJR.Fields("RefHon").Value) Then
-                                        If rcJR.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             ' Decimal.Floor drops the fractional part. Example:
                                             ' 250.75 becomes 250.
                                             djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("FKHon").Value * BNum(djrRow(8)))))
@@ -514,7 +514,7 @@ Partial Public Class cls_HELFO
                                             djrRow(6) = BNum(rcJR.Fields("FKHon").Value) * BNum(djrRow(8))
                                         End If
                                     Else
-                                        If rcJR.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("FKHon2").Value) * BNum(djrRow(8))))
                                         Else
                                             djrRow(6) = BNum(rcJR.Fields("FKHon2").Value) * BNum(djrRow(8))
@@ -523,13 +523,13 @@ Partial Public Class cls_HELFO
                                     End If
                                 Else
                                     If BNum(djrRow(5)) < BNum(rcJR.Fields("RefHon").Value) Then
-                                        If rcJR.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("RefHon").Value) * BNum(djrRow(8)) / 2))
                                         Else
                                             djrRow(6) = BNum(rcJR.Fields("FKHon").Value)
                                         End If
                                     Else
-                                        If rcJR.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("RefHon").Value) * BNum(djrRow(8)) / 2))
                                         Else
                                             djrRow(6) = BNum(rcJR.Fields("RefHon").Value) * BNum(djrRow(8))
@@ -538,7 +538,7 @@ Partial Public Class cls_HELFO
                                 End If
                             Else
 
-                                If rcJR.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                     djrRow(6) = Decimal.Floor(CDec(BNum(rcJR.Fields("RefHon").Value) * BNum(djrRow(8)) / 2))
                                 Else
                                     ' When the fee is below RefHon, the fee is replaced by FKHon1
@@ -553,7 +553,7 @@ Partial Public Class cls_HELFO
                             End If
 
 
-                        ElseIf RefType = RallavikNRefType15.TUFKjort Then
+                        ElseIf RefType = OpusNRefType15.TUFKjort Then
 
                             If DirekteOpp Then
                                 ' TUFKjort lines always carry a refund of 0, so they reach the
@@ -591,7 +591,7 @@ Partial Public Class cls_HELFO
                                 djrRow(6) = BNum(djrRow(5))
                                 djrRow(7) = 0
                             Else
-                                If rcJR.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                If rcJR.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                     djrRow(7) = CDec(Decimal.Round(CDec(BNum(djrRow(5)))) - Decimal.Round(CDec(BNum(djrRow(6)))))
                                 Else
                                     djrRow(7) = BNum(djrRow(5)) - BNum(djrRow(6))
@@ -609,7 +609,7 @@ Partial Public Class cls_HELFO
                                     If bFKREgning Then
                                         djrRow(5) = 0
                                         If DirekteOpp Then
-                                            If RefType = RallavikNRefType15.PerioB Then
+                                            If RefType = OpusNRefType15.PerioB Then
                                                 djrRow(7) = 0
                                             Else
                                                 djrRow(7) = BNum(rcJR.Fields("FKHon2").Value) - CDbl(Decimal.Round(CDec(BNum(rcJR.Fields("FKHon2").Value))))
@@ -618,7 +618,7 @@ Partial Public Class cls_HELFO
                                         Else
                                             djrRow(6) = BNum(rcJR.Fields("FKHon2").Value) / 100 * 80
 
-                                            If RefType = RallavikNRefType15.PerioB Then
+                                            If RefType = OpusNRefType15.PerioB Then
                                                 djrRow(7) = 0
                                             Else
                                                 djrRow(7) = BNum(rcJR.Fields("FKHon2").Value) / 100 * 20
@@ -628,7 +628,7 @@ Partial Public Class cls_HELFO
                                     Else
                                         djrRow(5) = 0
                                         djrRow(6) = BNum(rcJR.Fields("FKHon2").Value) / 100 * 80
-                                        If RefType = RallavikNRefType15.PerioB Then
+                                        If RefType = OpusNRefType15.PerioB Then
                                             djrRow(7) = 0
                                         Else
                                             djrRow(7) = BNum(rcJR.Fields("FKHon2").Value) / 100 * 20
@@ -637,7 +637,7 @@ Partial Public Class cls_HELFO
                                 Else
                                     djrRow(5) = 0
                                     djrRow(6) = BNum(rcJR.Fields("FKHon2").Value) / 100 * 80
-                                    If RefType = RallavikNRefType15.PerioB Then
+                                    If RefType = OpusNRefType15.PerioB Then
                                         djrRow(7) = 0
                                     Else
                                         djrRow(7) = BNum(rcJR.Fields("FKHon2").Value) / 100 * 20
@@ -645,7 +645,7 @@ Partial Public Class cls_HELFO
                                 End If
                             ElseIf IsFrikortRef15(RefType, "") Then
                                 If bFKREgning Then
-                                    If RefType = RallavikNRefType15.PerioB Then
+                                    If RefType = OpusNRefType15.PerioB Then
                                         djrRow(7) = 0
                                     Else
                                         djrRow(7) = BNum(rcJR.Fields("FKHon2").Value) - CDbl(Decimal.Round(CDec(BNum(rcJR.Fields("FKHon2").Value))))
@@ -659,7 +659,7 @@ Partial Public Class cls_HELFO
                             Else
                                 'Takst er ikke refunderbar
                                 If DirekteOpp Then
-                                    If RefType = RallavikNRefType15.TUF Or RefType = RallavikNRefType15.TUFKjort Then
+                                    If RefType = OpusNRefType15.TUF Or RefType = OpusNRefType15.TUFKjort Then
                                         djrRow(6) = 0
                                         djrRow(5) = BNum(rcJR.Fields("FKHon").Value)
                                     Else
@@ -667,7 +667,7 @@ Partial Public Class cls_HELFO
                                         djrRow(6) = 0
                                     End If
                                 Else
-                                    If RefType = RallavikNRefType15.TUF Or RefType = RallavikNRefType15.TUFKjort Then
+                                    If RefType = OpusNRefType15.TUF Or RefType = OpusNRefType15.TUFKjort Then
                                         djrRow(6) = 0
                                         djrRow(5) = BNum(rcJR.Fields("FKHon1").Value)
                                     Else
@@ -682,7 +682,7 @@ Partial Public Class cls_HELFO
                         ' These overrides run after the capping step at 510. The refund set here
                         ' is not capped at the fee, and the share is not recomputed.
                         Select Case RefType
-                            Case RallavikNRefType15.Bitt, RallavikNRefType15.BittF
+                            Case OpusNRefType15.Bitt, OpusNRefType15.BittF
 
                                 Select Case djrRow(4)
                                     Case "201", "202", "203", "204", "210", "211", "212", "301", "302", _
@@ -691,7 +691,7 @@ Partial Public Class cls_HELFO
                                         djrRow(6) = BNum(rcJR.Fields("FKHon").Value)
                                 End Select
 
-                            Case RallavikNRefType15.PerioA, RallavikNRefType15.PerioB
+                            Case OpusNRefType15.PerioA, OpusNRefType15.PerioB
 
                                 Select Case djrRow(4)
                                     ' Fluor (423) keeps the share computed above for both Perio
@@ -702,11 +702,11 @@ Partial Public Class cls_HELFO
                                     ' PerioB every code except 423 loses its share.
                                     Case "705", "706", "707"
 
-                                        If RefType = RallavikNRefType15.PerioA Then
+                                        If RefType = OpusNRefType15.PerioA Then
                                             djrRow(7) = 0
                                         End If
                                     Case Else
-                                        If Not RefType = RallavikNRefType15.PerioA Then
+                                        If Not RefType = OpusNRefType15.PerioA Then
                                             djrRow(7) = 0
                                         End If
 
@@ -728,7 +728,7 @@ Partial Public Class cls_HELFO
                                     End If
                                 End If
 
-                            Case RallavikNRefType15.SAMK
+                            Case OpusNRefType15.SAMK
                                 Select Case djrRow(4)
                                     Case "705", "706", "707"
                                         djrRow(7) = 0
@@ -748,9 +748,9 @@ Partial Public Class cls_HELFO
                             If bFKREgning Then
                                 SumEgenBetalingUtenPasFK = SumEgenBetalingUtenPasFK + BNum(djrRow(5))
 
-                            ElseIf RefType = RallavikNRefType15.BittF And Refusjonering = 100 Then
+                            ElseIf RefType = OpusNRefType15.BittF And Refusjonering = 100 Then
                                 SumEgenBetalingUtenPasFK = SumEgenBetalingUtenPasFK + BNum(djrRow(5))
-                            ElseIf RefType = RallavikNRefType15.BittF And Not Refusjonering = 100 Then
+                            ElseIf RefType = OpusNRefType15.BittF And Not Refusjonering = 100 Then
                                 SumEgenBetalingUtenPasFK = SumEgenBetalingUtenPasFK + BNum(djrRow(6))
                             Else
 
@@ -763,7 +763,7 @@ Partial Public Class cls_HELFO
 
                         ' On free-card bills other than BittF, the patient share is added to this
                         ' total as well.
-                        If bFKREgning And RefType <> RallavikNRefType15.BittF Then
+                        If bFKREgning And RefType <> OpusNRefType15.BittF Then
                             SumEgenBetalingUtenPasFK = SumEgenBetalingUtenPasFK + BNum(djrRow(7))
                         End If
 
@@ -783,16 +783,16 @@ Partial Public Class cls_HELFO
                     If IsRefTakst17(RefType) = False Then
                         SumEgenBetaling = 0
                     End If
-                    If RefType = RallavikNRefType15.PerioB Or _
-                         RefType = RallavikNRefType15.Attrisjon Or _
-                         RefType = RallavikNRefType15.Hypo Or _
-                         RefType = RallavikNRefType15.Allergi Or _
-                         RefType = RallavikNRefType15.TannskadeA Or _
-                         RefType = RallavikNRefType15.RøntgenLege Then
+                    If RefType = OpusNRefType15.PerioB Or _
+                         RefType = OpusNRefType15.Attrisjon Or _
+                         RefType = OpusNRefType15.Hypo Or _
+                         RefType = OpusNRefType15.Allergi Or _
+                         RefType = OpusNRefType15.TannskadeA Or _
+                         RefType = OpusNRefType15.RøntgenLege Then
 
                         SumEgenBetaling = 0
                     End If
-                    If RefType = RallavikNRefType15.BittF Then
+                    If RefType = OpusNRefType15.BittF Then
                         SumEgenBetaling = 0
                     End If
 
@@ -808,7 +808,7 @@ Partial Public Class cls_HELFO
                     If tmp_FL.Count = 0 Then
                         Select Case InsuranceSystem
 
-                            Case RallavikNInsuranceSystem.IS2019
+                            Case OpusNInsuranceSystem.IS2019
 
                                 regionArr = Region(0)
                                 For i2 = 0 To regionArr.Count - 1
@@ -828,7 +828,7 @@ Partial Public Class cls_HELFO
                     For i2 = 0 To tmp_FL.Count - 1
 
                         Select Case InsuranceSystem
-                            Case RallavikNInsuranceSystem.IS2019
+                            Case OpusNInsuranceSystem.IS2019
 
                                 tmp_Reg = tmp_FL(i2)
 

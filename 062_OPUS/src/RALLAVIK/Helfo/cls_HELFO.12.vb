@@ -10,7 +10,7 @@ Imports trSQL = RALLAVIKHelpTranslations.SQLBuilder
 
 #End Region
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 Partial Public Class cls_HELFO
 
 
@@ -25,13 +25,13 @@ Partial Public Class cls_HELFO
             ByVal BehandlerKrav As BehandlerKravHandler _
             , ByVal jrID As Integer _
             , ByVal PrintRpt As Boolean _
-            , ByVal InsuranceSystem As RallavikNInsuranceSystem _
+            , ByVal InsuranceSystem As OpusNInsuranceSystem _
             , Optional ByVal bForce As Boolean = False _
             , Optional ByVal _kredit As Boolean = False _
             )
 
         '8188
-        Dim refusjon As RallavikNRefusion
+        Dim refusjon As OpusNRefusion
         Dim PerioA(30) As String
         Dim PerioB(30) As String
         Dim sJaw(30) As String
@@ -224,7 +224,7 @@ Partial Public Class cls_HELFO
                         End If
                         Dim SibblingMod As String = Nothing
                         Dim SibblingModName As String = Nothing
-                        If OrthoFlag And (refusjon = RallavikNRefusion.Ref60 Or refusjon = RallavikNRefusion.Ref90) Then
+                        If OrthoFlag And (refusjon = OpusNRefusion.Ref60 Or refusjon = OpusNRefusion.Ref90) Then
                             SibblingMod = "S"
                             SibblingModName = "Søskenmoderasjon"
                         End If
@@ -250,7 +250,7 @@ Partial Public Class cls_HELFO
                         Dim KontorPas As String
                         Dim FrikortRef As Boolean
                         Dim _Kontor As String = ""
-                        Dim RefType17 As RallavikNRefType15
+                        Dim RefType17 As OpusNRefType15
                         Dim VariantKode17 As Integer
                         Dim RefTypeStr17 As String
                         Dim FriKode17 As Boolean
@@ -285,31 +285,31 @@ Partial Public Class cls_HELFO
                             IniHenvisRef = BNum(rsTmp18.Fields("RefusjonOrto").Value)
 
                             'BRUKER IKKE I HONORARBEREGNER - SKAL MAN TA 100,50,0 ETC
-                            If RefType17 = RallavikNRefType15.Bitt Then
+                            If RefType17 = OpusNRefType15.Bitt Then
                                 ' A Bitt invoice for a patient without an orthodontic record still
                                 ' counts as orthodontic when RefusjonOrto is above 0. The refund
                                 ' is then taken from that value.
                                 If Not OrthoFlag And IniHenvisRef > 0 Then
                                     OrthoFlag = True
                                     refusjon = IniHenvisRef
-                                    If refusjon = RallavikNRefusion.Ref60 Or refusjon = RallavikNRefusion.Ref90 Then
+                                    If refusjon = OpusNRefusion.Ref60 Or refusjon = OpusNRefusion.Ref90 Then
                                         SibblingMod = "S"
                                         SibblingModName = "Søskenmoderasjon"
                                     End If
                                 End If
-                                If OrthoFlag AndAlso (Not (refusjon = RallavikNRefusion.Ref60) Or Not (refusjon = RallavikNRefusion.Ref90)) AndAlso (IniHenvisRef = 4 Or IniHenvisRef = 5) Then
+                                If OrthoFlag AndAlso (Not (refusjon = OpusNRefusion.Ref60) Or Not (refusjon = OpusNRefusion.Ref90)) AndAlso (IniHenvisRef = 4 Or IniHenvisRef = 5) Then
                                     refusjon = IniHenvisRef
-                                    If refusjon = RallavikNRefusion.Ref60 Or refusjon = RallavikNRefusion.Ref90 Then
+                                    If refusjon = OpusNRefusion.Ref60 Or refusjon = OpusNRefusion.Ref90 Then
                                         SibblingMod = "S"
                                         SibblingModName = "Søskenmoderasjon"
                                     End If
                                 End If
                             Else
                                 OrthoFlag = False
-                                refusjon = RallavikNRefusion.Ref0
+                                refusjon = OpusNRefusion.Ref0
                             End If
 
-                            If RefType17 = RallavikNRefType15.Bitt Then
+                            If RefType17 = OpusNRefType15.Bitt Then
                                 _Kontor += " - " & SettRefProsent(BNum(rsTmp18.Fields("RefusjonOrto").Value)) & "%"
                             End If
 
@@ -350,7 +350,7 @@ Partial Public Class cls_HELFO
                             ' total checks after the loop also treat the invoice as TUFKjort.
                             If BNum(rsTmp20.Fields("Refusjon").Value) >= 75 Then
                                 RefusjonsProsent = rsTmp20.Fields("Refusjon").Value - 75
-                                RefType17 = RallavikNRefType15.TUFKjort
+                                RefType17 = OpusNRefType15.TUFKjort
                             End If
 
                             MyArray(0) = i
@@ -430,21 +430,21 @@ Partial Public Class cls_HELFO
 
                             ' Orthodontic invoices send the whole fee: FKHon for direct
                             ' settlement, otherwise FKHon1. No refund is set here.
-                            If RefType17 = RallavikNRefType15.Bitt Then
+                            If RefType17 = OpusNRefType15.Bitt Then
                                 'Tannregulering betales 100 % før refusjon. (praktisk talt tømming av trygdegirokontoret)
                                 If DirekteOppgjor Then
                                     MyArray(5) = BNum(rsTmp20.Fields("FKHon").Value)
                                 Else
                                     MyArray(5) = BNum(rsTmp20.Fields("FKHon1").Value)
                                 End If
-                            ElseIf RefType17 = RallavikNRefType15.BittF And IniHenvisRef = 100 Then
+                            ElseIf RefType17 = OpusNRefType15.BittF And IniHenvisRef = 100 Then
                                 'Tannregulering betales 100 % før refusjon. (praktisk talt tømming av trygdegirokontoret)
                                 If DirekteOppgjor Then
                                     MyArray(5) = BNum(rsTmp20.Fields("FKHon").Value)
                                 Else
                                     MyArray(5) = BNum(rsTmp20.Fields("FKHon1").Value)
                                 End If
-                            ElseIf RefType17 = RallavikNRefType15.BittF And IniHenvisRef <> 100 Then
+                            ElseIf RefType17 = OpusNRefType15.BittF And IniHenvisRef <> 100 Then
                                 ' BittF below 100 percent takes its fee from FKHon2, and its
                                 ' refund from FKHon, FKHon1 or RefHon depending on settlement and
                                 ' frikort.
@@ -452,13 +452,13 @@ Partial Public Class cls_HELFO
                                 If DirekteOppgjor Then
                                     If FrikortRef Then
                                         If BNum(MyArray(5)) < BNum(rsTmp20.Fields("RefHon").Value) Then
-                                            If rsTmp20.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                            If rsTmp20.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 MyArray(6) = BNum(rsTmp20.Fields("FKHon").Value)
                                             Else
                                                 MyArray(6) = BNum(rsTmp20.Fields("FKHon").Value)
                                             End If
                                         Else
-                                            If rsTmp20.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                            If rsTmp20.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 ' Ref50 halves the count, not the rate. RefHon 400
                                                 ' with a count of 3 gives 400 * 1.5 = 600.
                                                 MyArray(6) = BNum(rsTmp20.Fields("RefHon").Value) * (BNum(MyArray(8)) / 2)
@@ -474,18 +474,18 @@ Partial Public Class cls_HELFO
                                 End If
                             Else
                                 Select Case RefType17
-                                    Case RallavikNRefType15.PerioB, _
-                                    RallavikNRefType15.PerioA, _
-                                    RallavikNRefType15.Attrisjon, _
-                                    RallavikNRefType15.Hypo, _
-                                    RallavikNRefType15.Allergi, _
-                                    RallavikNRefType15.TannskadeA, _
-                                    RallavikNRefType15.RøntgenLege
+                                    Case OpusNRefType15.PerioB, _
+                                    OpusNRefType15.PerioA, _
+                                    OpusNRefType15.Attrisjon, _
+                                    OpusNRefType15.Hypo, _
+                                    OpusNRefType15.Allergi, _
+                                    OpusNRefType15.TannskadeA, _
+                                    OpusNRefType15.RøntgenLege
 
                                         ' PerioB rows carry no patient share. The other listed
                                         ' types keep only the fractional part of FKHon2, which is
                                         ' then replaced at 510.
-                                        If RefType17 = RallavikNRefType15.PerioB Then
+                                        If RefType17 = OpusNRefType15.PerioB Then
                                             MyArray(7) = 0
                                         Else
                                             ' The patient share here is only the fractional part
@@ -498,13 +498,13 @@ Partial Public Class cls_HELFO
                                         If DirekteOppgjor Then
                                             If FrikortRef Then
                                                 If BNum(MyArray(5)) < BNum(rsTmp20.Fields("RefHon").Value) Then
-                                                    If rsTmp20.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If rsTmp20.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         MyArray(6) = Decimal.Floor(BNum(rsTmp20.Fields("FKHon").Value * BNum(MyArray(8))))
                                                     Else
                                                         MyArray(6) = BNum(rsTmp20.Fields("FKHon").Value) * BNum(MyArray(8))
                                                     End If
                                                 Else
-                                                    If rsTmp20.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If rsTmp20.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         MyArray(6) = Decimal.Floor(BNum(rsTmp20.Fields("FKHon2").Value) * BNum(MyArray(8)))
                                                     Else
                                                         MyArray(6) = BNum(rsTmp20.Fields("FKHon2").Value) * BNum(MyArray(8))
@@ -512,7 +512,7 @@ Partial Public Class cls_HELFO
                                                 End If
                                             Else
                                                 If BNum(MyArray(5)) < BNum(rsTmp20.Fields("RefHon").Value) Then
-                                                    If rsTmp20.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If rsTmp20.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         ' The whole product is halved before flooring.
                                                         ' RefHon 355 with a count of 1 gives Floor(177.5) =
                                                         ' 177.
@@ -521,7 +521,7 @@ Partial Public Class cls_HELFO
                                                         MyArray(6) = BNum(rsTmp20.Fields("FKHon").Value)
                                                     End If
                                                 Else
-                                                    If rsTmp20.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If rsTmp20.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         MyArray(6) = Decimal.Floor(BNum(rsTmp20.Fields("RefHon").Value) * (BNum(MyArray(8))) / 2)
                                                     Else
                                                         MyArray(6) = BNum(rsTmp20.Fields("RefHon").Value) * BNum(MyArray(8))
@@ -529,7 +529,7 @@ Partial Public Class cls_HELFO
                                                 End If
                                             End If
                                         Else
-                                            If rsTmp20.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                            If rsTmp20.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 MyArray(6) = Decimal.Floor(BNum(rsTmp20.Fields("RefHon").Value) * (BNum(MyArray(8)) / 2))
                                             Else
                                                 If BNum(MyArray(5)) < BNum(rsTmp20.Fields("RefHon").Value) Then
@@ -545,7 +545,7 @@ Partial Public Class cls_HELFO
 
                                     ' TUFKjort rows never carry a refund. The fee comes from FKHon
                                     ' for direct settlement and from FKHon1 otherwise.
-                                    Case RallavikNRefType15.TUFKjort
+                                    Case OpusNRefType15.TUFKjort
 
                                         If DirekteOppgjor Then
                                             sHonorar(i) = BNum(rsTmp20.Fields("FKHon").Value)
@@ -582,7 +582,7 @@ Partial Public Class cls_HELFO
                             ElseIf BNum(MyArray(5)) < BNum(MyArray(6)) Then
                                 MyArray(6) = BNum(MyArray(5))
                                 MyArray(7) = 0
-                            ElseIf rsTmp20.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                            ElseIf rsTmp20.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                 MyArray(7) = Decimal.Subtract(Decimal.Round(BNum(MyArray(5))), Decimal.Round(BNum(MyArray(6))))
                             Else
                                 'Summen med desimaler. Derimot avrundes alle summer nå to steder bak komma
@@ -595,7 +595,7 @@ Partial Public Class cls_HELFO
                                         If FrikortRef Then
                                             MyArray(5) = 0
                                             If DirekteOppgjor Then
-                                                If RefType17 = RallavikNRefType15.PerioB Then
+                                                If RefType17 = OpusNRefType15.PerioB Then
                                                     MyArray(7) = 0
                                                 Else
                                                     MyArray(7) = BNum(rsTmp20.Fields("FKHon2").Value) - Decimal.Round(BNum(rsTmp20.Fields("FKHon2").Value))
@@ -603,7 +603,7 @@ Partial Public Class cls_HELFO
                                                 MyArray(5) = BNum(rsTmp20.Fields("FKHon2").Value)
                                             Else
                                                 MyArray(6) = CStr(BNum(rsTmp20.Fields("FKHon2").Value) / 100 * 80) 'Referanse andel av HF-2 - 80%
-                                                If RefType17 = RallavikNRefType15.PerioB Then
+                                                If RefType17 = OpusNRefType15.PerioB Then
                                                     MyArray(7) = 0
                                                 Else
                                                     MyArray(7) = CStr(BNum(rsTmp20.Fields("FKHon2").Value) / 100 * 20)
@@ -612,7 +612,7 @@ Partial Public Class cls_HELFO
                                         Else
                                             MyArray(5) = 0  'Ingen honorar betaling
                                             MyArray(6) = CStr(BNum(rsTmp20.Fields("FKHon2").Value) / 100 * 80) 'Referanse andel av HF-2 - 80%
-                                            If RefType17 = RallavikNRefType15.PerioB Then
+                                            If RefType17 = OpusNRefType15.PerioB Then
                                                 MyArray(7) = 0
                                             Else
                                                 MyArray(7) = CStr(BNum(rsTmp20.Fields("FKHon2").Value) / 100 * 20) 'Egenandel av HF-2 20%
@@ -621,7 +621,7 @@ Partial Public Class cls_HELFO
                                     Else
                                         MyArray(5) = 0  'Ingen honorar betaling
                                         MyArray(6) = CStr(BNum(rsTmp20.Fields("FKHon2").Value) / 100 * 80) 'Referanse andel av HF-2 - 80%
-                                        If RefType17 = RallavikNRefType15.PerioB Then
+                                        If RefType17 = OpusNRefType15.PerioB Then
                                             MyArray(7) = 0
                                         Else
                                             MyArray(7) = CStr(BNum(rsTmp20.Fields("FKHon2").Value) / 100 * 20) 'Egenandel av HF-2 20%
@@ -629,7 +629,7 @@ Partial Public Class cls_HELFO
                                     End If
                                 ElseIf IsFrikortRef15(RefType17, "") Then
                                     If FrikortRef Then
-                                        If RefType17 = RallavikNRefType15.PerioB Then
+                                        If RefType17 = OpusNRefType15.PerioB Then
                                             MyArray(7) = 0
                                         Else
                                             MyArray(7) = BNum(rsTmp20.Fields("FKHon2").Value) - Decimal.Round(BNum(rsTmp20.Fields("FKHon2").Value))
@@ -642,7 +642,7 @@ Partial Public Class cls_HELFO
                                     End If
                                 Else
                                     If DirekteOppgjor Then
-                                        If RefType17 = RallavikNRefType15.TUF Or RefType17 = RallavikNRefType15.TUFKjort Then
+                                        If RefType17 = OpusNRefType15.TUF Or RefType17 = OpusNRefType15.TUFKjort Then
                                             MyArray(6) = 0
                                             MyArray(5) = BNum(rsTmp20.Fields("FKHon").Value)
                                         Else
@@ -650,7 +650,7 @@ Partial Public Class cls_HELFO
                                             MyArray(6) = 0  ' Ingen refusjon
                                         End If
                                     Else
-                                        If RefType17 = RallavikNRefType15.TUF Or RefType17 = RallavikNRefType15.TUFKjort Then
+                                        If RefType17 = OpusNRefType15.TUF Or RefType17 = OpusNRefType15.TUFKjort Then
                                             MyArray(6) = 0
                                             MyArray(5) = BNum(rsTmp20.Fields("FKHon1").Value)
                                         Else
@@ -663,8 +663,8 @@ Partial Public Class cls_HELFO
                             End If
 
                             Select Case RefType17
-                                Case RallavikNRefType15.Attrisjon, _
-                                RallavikNRefType15.Hypo
+                                Case OpusNRefType15.Attrisjon, _
+                                OpusNRefType15.Hypo
 
                                     ' For these codes the refund is reset to the full FKHon after
                                     ' the split at 510, so the patient share computed there stays
@@ -676,15 +676,15 @@ Partial Public Class cls_HELFO
                                     End Select
                                 ' Code 423 is left as set at 522. Codes 705-707 lose their share
                                 ' only for PerioA, and all other codes only for PerioB.
-                                Case RallavikNRefType15.PerioB, RallavikNRefType15.PerioA
+                                Case OpusNRefType15.PerioB, OpusNRefType15.PerioA
                                     Select Case MyArray(4)
                                         Case "423"
                                         Case "705", "706", "707"
-                                            If RefType17 = RallavikNRefType15.PerioA Then
+                                            If RefType17 = OpusNRefType15.PerioA Then
                                                 MyArray(7) = 0
                                             End If
                                         Case Else
-                                            If RefType17 = RallavikNRefType15.PerioA Then
+                                            If RefType17 = OpusNRefType15.PerioA Then
                                             Else
                                                 MyArray(7) = 0
                                             End If
@@ -702,12 +702,12 @@ Partial Public Class cls_HELFO
                                         End If
                                     End If
                                 ' SAMK rows with codes 705-707 carry no patient share.
-                                Case RallavikNRefType15.SAMK
+                                Case OpusNRefType15.SAMK
                                     Select Case MyArray(4)
                                         Case "705", "706", "707"
                                             MyArray(7) = 0
                                     End Select
-                                Case RallavikNRefType15.TUF
+                                Case OpusNRefType15.TUF
                             End Select
 
                             SumRef = SumRef + BNum(MyArray(6))
@@ -718,9 +718,9 @@ Partial Public Class cls_HELFO
                                 If FrikortRef Then
                                     ReferanseBelop += (BNum(MyArray(5)))
                                 Else
-                                    If RefType17 = RallavikNRefType15.BittF And IniHenvisRef = 100 Then
+                                    If RefType17 = OpusNRefType15.BittF And IniHenvisRef = 100 Then
                                         ReferanseBelop += (BNum(MyArray(5)))
-                                    ElseIf RefType17 = RallavikNRefType15.BittF And IniHenvisRef <> 100 Then
+                                    ElseIf RefType17 = OpusNRefType15.BittF And IniHenvisRef <> 100 Then
                                         ReferanseBelop += (BNum(MyArray(6)))
                                     Else
                                         ReferanseBelop += (BNum(MyArray(6)))
@@ -730,7 +730,7 @@ Partial Public Class cls_HELFO
                                 ReferanseBelop += (BNum(MyArray(5)))
                             End If
                             If FrikortRef = True Then
-                                If RefType17 <> RallavikNRefType15.BittF Then
+                                If RefType17 <> OpusNRefType15.BittF Then
                                     ReferanseBelop += (BNum(MyArray(7)))
                                 End If
                             End If
@@ -749,11 +749,11 @@ Partial Public Class cls_HELFO
                         If Not IsRefTakst17(RefType17) Then
                             SumHF = Nothing
                         End If
-                        If RefType17 = RallavikNRefType15.PerioB Or RefType17 = RallavikNRefType15.Allergi Or RefType17 = RallavikNRefType15.Attrisjon Or _
-                        RefType17 = RallavikNRefType15.TannskadeA Or RefType17 = RallavikNRefType15.Hypo Or RefType17 = RallavikNRefType15.RøntgenLege Then
+                        If RefType17 = OpusNRefType15.PerioB Or RefType17 = OpusNRefType15.Allergi Or RefType17 = OpusNRefType15.Attrisjon Or _
+                        RefType17 = OpusNRefType15.TannskadeA Or RefType17 = OpusNRefType15.Hypo Or RefType17 = OpusNRefType15.RøntgenLege Then
                             SumHF = Nothing
                         End If
-                        If RefType17 = RallavikNRefType15.BittF Then
+                        If RefType17 = OpusNRefType15.BittF Then
                             SumHF = Nothing
                         End If
                         Dim SumRefVis As String
@@ -779,7 +779,7 @@ Partial Public Class cls_HELFO
                         '-- # Tannrapportering # --'
                         If TanntypeMatrix.Count = 0 Then
                             Select Case InsuranceSystem
-                                Case RallavikNInsuranceSystem.IS2021
+                                Case OpusNInsuranceSystem.IS2021
 
                                     'Whole Dentition: See if there are teeth by searching for a Patient to see if there's localisation
                                     RegionMatrix = Region(0)
@@ -808,7 +808,7 @@ Partial Public Class cls_HELFO
                         '-- Legg til tannrapportering (foreløpig kun en hel tannrapportering pr. giro)
                         For i = 0 To TanntypeMatrix.Count - 1
                             Select Case InsuranceSystem
-                                Case RallavikNInsuranceSystem.IS2021
+                                Case OpusNInsuranceSystem.IS2021
 
                                     Dim tr As String() = TanntypeMatrix(i)
                                     ' Under IS2021 a tooth entry is sent as tooth and surface

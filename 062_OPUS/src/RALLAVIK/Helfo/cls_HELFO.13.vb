@@ -13,7 +13,7 @@ Imports vl = RALLAVIK.GalbemexLink
 
 Imports Proxy_Segment_040401
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 Partial Public Class cls_HELFO
 
 
@@ -23,13 +23,13 @@ Partial Public Class cls_HELFO
     ''' Fills BehandlerKrav with one electronic claim for the bill linked to journal row jrID. A
     ''' jrID of 0 or less returns it unchanged.
     ''' </summary>
-    Function SkrivNoTrygdSkjema26(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, InsuranceSystem As RallavikNInsuranceSystem, Optional bForce As Boolean = False, Optional _kredit As Boolean = False)
+    Function SkrivNoTrygdSkjema26(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, InsuranceSystem As OpusNInsuranceSystem, Optional bForce As Boolean = False, Optional _kredit As Boolean = False)
         Dim rs As ADODB.Recordset
         Dim Regningstypetekst As String = ""
         Dim sSql As String
         Dim TVRID As Long
         Dim DirekteOppgjorTVR As Boolean
-        Dim Refusjon As RallavikNRefusion
+        Dim Refusjon As OpusNRefusion
         Dim RefusjonOrto As Integer
         Dim FKHon As Decimal
         Dim FriKortBrukt As Boolean
@@ -37,7 +37,7 @@ Partial Public Class cls_HELFO
         Dim RefHon As Decimal
         Dim diffHon As Decimal
 
-        Dim RefTyp As RallavikNRefType15
+        Dim RefTyp As OpusNRefType15
 
         Dim TannNr() As String
         Dim sTann() As String
@@ -76,7 +76,7 @@ Partial Public Class cls_HELFO
         Dim rsP As ADODB.Recordset
         Dim rsTK As ADODB.Recordset
         Dim bOrthoRecord As Boolean = False
-        Dim orthoRefusion As RallavikNRefusion
+        Dim orthoRefusion As OpusNRefusion
         Dim koreksjonsKode As String = Nothing
         Dim koreksjonsTekst As String = Nothing
         Dim refTypeCode As String = Nothing
@@ -145,7 +145,7 @@ Partial Public Class cls_HELFO
 
                         If (rsP.Fields("OrthoRecord").Value = True) Then
                             bOrthoRecord = True
-                            orthoRefusion = CType(BNum(rsP.Fields("OrthoRefund").Value), RallavikNRefusion)
+                            orthoRefusion = CType(BNum(rsP.Fields("OrthoRefund").Value), OpusNRefusion)
                         End If
 
                         ' **** KUNDEOPPLYSNINGER  ****
@@ -192,7 +192,7 @@ Partial Public Class cls_HELFO
                             End If
                         End If
 
-                        Dim eeaContent As RALLAVIK.BusinessLogic.Helpers.EeaClaimContent = Nothing
+                        Dim eeaContent As OPUS.BusinessLogic.Helpers.EeaClaimContent = Nothing
                         ' EEA data is looked up by TVRID. Without an entry the nationality is "NO"
                         ' and no EEA block is added.
                         eeaClaimContents.TryGetValue(TVRID, eeaContent)
@@ -230,7 +230,7 @@ Partial Public Class cls_HELFO
 
                     ' Ortho refund Ref60 or Ref90 marks the claim with sibling discount "S".
                     If bOrthoRecord = True Then
-                        If orthoRefusion = RallavikNRefusion.Ref60 Or orthoRefusion = RallavikNRefusion.Ref90 Then
+                        If orthoRefusion = OpusNRefusion.Ref60 Or orthoRefusion = OpusNRefusion.Ref90 Then
                             koreksjonsKode = "S"
                             koreksjonsTekst = "Søskenmoderasjon"
                         End If
@@ -268,15 +268,15 @@ Partial Public Class cls_HELFO
                         PasFrikortTrygdekontor = mod_Misc.BStr(rs.Fields("PasFrikortTrygdekontor").Value)
                         DirekteOppgjorTVR = CBool(rs.Fields("DirekteOppgjor").Value)
 
-                        Regningstypetekst = NoRefTypeLangTekst15(CType(BNum(rs.Fields("Regningtype").Value), RallavikNRefType15))
+                        Regningstypetekst = NoRefTypeLangTekst15(CType(BNum(rs.Fields("Regningtype").Value), OpusNRefType15))
                         Rettighet = CBool(rs.Fields("Rettighet").Value)
-                        RefTyp = CType(BNum(rs.Fields("Regningtype").Value), RallavikNRefType15)
+                        RefTyp = CType(BNum(rs.Fields("Regningtype").Value), OpusNRefType15)
                         RefusjonOrto = CInt(BNum(rs.Fields("RefusjonOrto").Value))
-                        If RefTyp = RallavikNRefType15.Bitt Then
+                        If RefTyp = OpusNRefType15.Bitt Then
                             If Not bOrthoRecord And RefusjonOrto > 0 Then
                                 bOrthoRecord = True
-                                orthoRefusion = CType(RefusjonOrto, RallavikNRefusion)
-                                If orthoRefusion = RallavikNRefusion.Ref60 Or orthoRefusion = RallavikNRefusion.Ref90 Then
+                                orthoRefusion = CType(RefusjonOrto, OpusNRefusion)
+                                If orthoRefusion = OpusNRefusion.Ref60 Or orthoRefusion = OpusNRefusion.Ref90 Then
                                     koreksjonsKode = "S"
                                     koreksjonsTekst = "Søskenmoderasjon"
                                 End If
@@ -284,9 +284,9 @@ Partial Public Class cls_HELFO
                             ' For an ortho claim, a RefusjonOrto of 4 or 5 on the claim replaces
                             ' the refund taken from the patient record, and may set the sibling
                             ' correction.
-                            If bOrthoRecord AndAlso (Not orthoRefusion = RallavikNRefusion.Ref60 Or Not orthoRefusion = RallavikNRefusion.Ref90) AndAlso (RefusjonOrto = 4 Or RefusjonOrto = 5) Then
-                                orthoRefusion = CType(RefusjonOrto, RallavikNRefusion)
-                                If orthoRefusion = RallavikNRefusion.Ref60 Or orthoRefusion = RallavikNRefusion.Ref90 Then
+                            If bOrthoRecord AndAlso (Not orthoRefusion = OpusNRefusion.Ref60 Or Not orthoRefusion = OpusNRefusion.Ref90) AndAlso (RefusjonOrto = 4 Or RefusjonOrto = 5) Then
+                                orthoRefusion = CType(RefusjonOrto, OpusNRefusion)
+                                If orthoRefusion = OpusNRefusion.Ref60 Or orthoRefusion = OpusNRefusion.Ref90 Then
                                     koreksjonsKode = "S"
                                     koreksjonsTekst = "Søskenmoderasjon"
                                 End If
@@ -295,11 +295,11 @@ Partial Public Class cls_HELFO
                             ' Resetting here does not clear a koreksjonsKode that was already set
                             ' from the patient record.
                             bOrthoRecord = False
-                            orthoRefusion = RallavikNRefusion.Ref0
+                            orthoRefusion = OpusNRefusion.Ref0
                         End If
                         ' store Refusjonproscent in a Bitt-omsorg-claim
-                        If RefTyp = RallavikNRefType15.Bitt Then
-                            Regningstypetekst &= " - " & SettRefProsent(CType(BNum(rs.Fields("RefusjonOrto").Value), RallavikNRefusion)) & "%"
+                        If RefTyp = OpusNRefType15.Bitt Then
+                            Regningstypetekst &= " - " & SettRefProsent(CType(BNum(rs.Fields("RefusjonOrto").Value), OpusNRefusion)) & "%"
                         End If
                         DirekteGiro = CBool(rs.Fields("DirekteGiro").Value)
                         sHPR = BStr(rs.Fields("HPR").Value)
@@ -337,8 +337,8 @@ Partial Public Class cls_HELFO
                         ' so the change carries over to the following rows and to the claim-level
                         ' checks after the loop.
                         If (BNum(rs.Fields("Refusjon").Value)) >= 75 Then
-                            Refusjon = CType(CInt(rs.Fields("Refusjon").Value - 75), RallavikNRefusion)
-                            RefTyp = RallavikNRefType15.TUFKjort
+                            Refusjon = CType(CInt(rs.Fields("Refusjon").Value - 75), OpusNRefusion)
+                            RefTyp = OpusNRefType15.TUFKjort
                         End If
                         BehTakst(0) = CStr(i)
                         If Not IsDBNull(rs.Fields("BehDato").Value) Then
@@ -387,30 +387,30 @@ Partial Public Class cls_HELFO
                             BehTakst(8) = CStr(1)
                         End If
 
-                        If RefTyp = RallavikNRefType15.Bitt Then
+                        If RefTyp = OpusNRefType15.Bitt Then
                             If DirekteOppgjorTVR = True Then
                                 BehTakst(5) = CStr(BNum(rs.Fields("FKHon").Value))
                             Else
                                 BehTakst(5) = CStr(BNum(rs.Fields("FKHon1").Value))
                             End If
-                        ElseIf RefTyp = RallavikNRefType15.BittF And RefusjonOrto = 100 Then
+                        ElseIf RefTyp = OpusNRefType15.BittF And RefusjonOrto = 100 Then
                             If DirekteOppgjorTVR = True Then
                                 BehTakst(5) = CStr(BNum(rs.Fields("FKHon").Value))
                             Else
                                 BehTakst(5) = CStr(BNum(rs.Fields("FKHon1").Value))
                             End If
-                        ElseIf RefTyp = RallavikNRefType15.BittF And Not RefusjonOrto = 100 Then
+                        ElseIf RefTyp = OpusNRefType15.BittF And Not RefusjonOrto = 100 Then
                             BehTakst(5) = CStr(BNum(rs.Fields("FKHon2").Value))
                             If DirekteOppgjorTVR = True Then
                                 If (FriKortBrukt = True) Then
                                     If (BNum(BehTakst(5)) < BNum(rs.Fields("RefHon").Value)) Then
-                                        If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             BehTakst(6) = CStr(BNum(rs.Fields("FKHon").Value))
                                         Else
                                             BehTakst(6) = CStr(BNum(rs.Fields("FKHon").Value))
                                         End If
                                     Else
-                                        If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             ' Ref50 refunds half of RefHon times the count, so
                                             ' RefHon 400 with count 2 gives 400.
                                             BehTakst(6) = CStr(BNum(rs.Fields("RefHon").Value) * BNum(BehTakst(8)) / 2)
@@ -426,10 +426,10 @@ Partial Public Class cls_HELFO
                             End If
                         Else
                             Select Case RefTyp
-                                Case RallavikNRefType15.PerioB, RallavikNRefType15.Bitt, RallavikNRefType15.BittF,
-                                     RallavikNRefType15.Attrisjon, RallavikNRefType15.Hypo, RallavikNRefType15.Allergi,
-                                     RallavikNRefType15.TannskadeA, RallavikNRefType15.RøntgenLege
-                                    If (RefTyp = RallavikNRefType15.PerioB) Then
+                                Case OpusNRefType15.PerioB, OpusNRefType15.Bitt, OpusNRefType15.BittF,
+                                     OpusNRefType15.Attrisjon, OpusNRefType15.Hypo, OpusNRefType15.Allergi,
+                                     OpusNRefType15.TannskadeA, OpusNRefType15.RøntgenLege
+                                    If (RefTyp = OpusNRefType15.PerioB) Then
                                         BehTakst(7) = CStr(BNum(rs.Fields("FKHon2").Value) - Decimal.Round(CDec(BNum(rs.Fields("FKHon2").Value))))
                                     Else
                                         BehTakst(7) = CStr(BNum(rs.Fields("FKHon2").Value) - Decimal.Round(CDec(BNum(rs.Fields("FKHon2").Value))))
@@ -438,7 +438,7 @@ Partial Public Class cls_HELFO
                                     If DirekteOppgjorTVR = True Then
                                         If (FriKortBrukt = True) Then
                                             If (BNum(BehTakst(5)) < BNum(rs.Fields("RefHon").Value)) Then
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     ' Decimal.Floor drops the øre on half refunds.
                                                     ' RefHon 455 with count 1 gives 227.
                                                     BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("FKHon").Value * BNum(BehTakst(8))))))
@@ -446,7 +446,7 @@ Partial Public Class cls_HELFO
                                                     BehTakst(6) = CStr(BNum(rs.Fields("FKHon").Value) * BNum(BehTakst(8)))
                                                 End If
                                             Else
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("FKHon2").Value) * BNum(BehTakst(8)))))
                                                 Else
                                                     BehTakst(6) = CStr(BNum(rs.Fields("FKHon2").Value) * BNum(BehTakst(8)))
@@ -454,13 +454,13 @@ Partial Public Class cls_HELFO
                                             End If
                                         Else
                                             If (BNum(BehTakst(5)) < BNum(rs.Fields("RefHon").Value)) Then
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("RefHon").Value) * BNum(BehTakst(8)) / 2)))
                                                 Else
                                                     BehTakst(6) = CStr(BNum(rs.Fields("FKHon").Value))
                                                 End If
                                             Else
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("RefHon").Value) * BNum(BehTakst(8)) / 2)))
                                                 Else
                                                     BehTakst(6) = CStr(BNum(rs.Fields("RefHon").Value) * BNum(BehTakst(8)))
@@ -470,7 +470,7 @@ Partial Public Class cls_HELFO
                                     Else
                                         ' In this branch, when the fee is below RefHon the fee is
                                         ' switched to FKHon1 and slot 6 is left unset.
-                                        If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             BehTakst(6) = CStr(Decimal.Floor(CDec(BNum(rs.Fields("RefHon").Value) * BNum(BehTakst(8)) / 2)))
                                         ElseIf CDbl(BehTakst(5)) < BNum(rs.Fields("RefHon").Value) Then
                                             BehTakst(5) = CStr(BNum(rs.Fields("FKHon1").Value))
@@ -481,7 +481,7 @@ Partial Public Class cls_HELFO
 
                                 ' TUFKjort rows never carry a refund. Only the fee is reported,
                                 ' from FKHon with direct settlement and from FKHon1 without it.
-                                Case RallavikNRefType15.TUFKjort
+                                Case OpusNRefType15.TUFKjort
                                     If DirekteOppgjorTVR = True Then
                                         BehandlingsTekst(i) = CStr(BNum(rs.Fields("FKHon").Value))
                                         BehTakst(5) = CStr(BNum(rs.Fields("FKHon").Value))
@@ -520,7 +520,7 @@ Partial Public Class cls_HELFO
                                 BehTakst(6) = CStr(BNum(BehTakst(5)))
                                 BehTakst(7) = CStr(0)
                             Else
-                                If (rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50) Then
+                                If (rs.Fields("Refusjon").Value = OpusNRefusion.Ref50) Then
                                     ' For Ref50 both amounts are rounded before subtracting, and
                                     ' Decimal.Round uses banker's rounding. A fee of 812.50
                                     ' becomes 812, so with a refund of 406 the difference is 406.
@@ -537,16 +537,16 @@ Partial Public Class cls_HELFO
                         ' parts always add back to the fee. For example, 1237 splits into 989 and
                         ' 248.
                         If (BehTakst(4) = "423") Or (BehTakst(4) = "504") Then
-                            If mod_Misc.IsRefTakst17(CType(RefTyp, mod_Misc.RallavikNRefType15)) Then
+                            If mod_Misc.IsRefTakst17(CType(RefTyp, mod_Misc.OpusNRefType15)) Then
                                 ' Akuttakst
-                                If mod_Misc.IsFrikortRef15(CType(RefTyp, mod_Misc.RallavikNRefType15), "") Then
+                                If mod_Misc.IsFrikortRef15(CType(RefTyp, mod_Misc.OpusNRefType15), "") Then
                                     If (FriKortBrukt = True) Then
                                         BehTakst(5) = CStr(0)
                                         ' With frikort and direct settlement the fee becomes
                                         ' FKHon2, and slot 6 keeps whatever value the earlier
                                         ' rules gave it.
                                         If DirekteOppgjorTVR Then
-                                            If (RefTyp = RallavikNRefType15.PerioB) Then
+                                            If (RefTyp = OpusNRefType15.PerioB) Then
                                                 BehTakst(7) = CStr(BNum(rs.Fields("FKHon2").Value) - Decimal.Round(CDec(BNum(rs.Fields("FKHon2").Value))))
                                             Else
                                                 BehTakst(7) = CStr(BNum(rs.Fields("FKHon2").Value) - Decimal.Round(CDec(BNum(rs.Fields("FKHon2").Value))))
@@ -554,7 +554,7 @@ Partial Public Class cls_HELFO
                                             BehTakst(5) = CStr(BNum(rs.Fields("FKHon2").Value))
                                         Else
                                             BehTakst(6) = CStr(Math.Floor(BNum(rs.Fields("FKHon2").Value) / 100 * 80))
-                                            If (RefTyp = RallavikNRefType15.PerioB) Then
+                                            If (RefTyp = OpusNRefType15.PerioB) Then
                                                 BehTakst(7) = CStr(Math.Ceiling(BNum(rs.Fields("FKHon2").Value) / 100 * 20))
                                             Else
                                                 BehTakst(7) = CStr(Math.Ceiling(BNum(rs.Fields("FKHon2").Value) / 100 * 20))
@@ -563,7 +563,7 @@ Partial Public Class cls_HELFO
                                     Else
                                         BehTakst(5) = CStr(0)
                                         BehTakst(6) = CStr(Math.Floor(BNum(rs.Fields("FKHon2").Value) / 100 * 80))
-                                        If (RefTyp = RallavikNRefType15.PerioB) Then
+                                        If (RefTyp = OpusNRefType15.PerioB) Then
                                             BehTakst(7) = CStr(Math.Ceiling(BNum(rs.Fields("FKHon2").Value) / 100 * 20))
                                         Else
                                             BehTakst(7) = CStr(Math.Ceiling(BNum(rs.Fields("FKHon2").Value) / 100 * 20))
@@ -572,16 +572,16 @@ Partial Public Class cls_HELFO
                                 Else
                                     BehTakst(5) = CStr(0)
                                     BehTakst(6) = CStr(Math.Floor(BNum(rs.Fields("FKHon2").Value) / 100 * 80))
-                                    If (RefTyp = RallavikNRefType15.PerioB) Then
+                                    If (RefTyp = OpusNRefType15.PerioB) Then
                                         BehTakst(7) = CStr(Math.Ceiling(BNum(rs.Fields("FKHon2").Value) / 100 * 20))
                                     Else
                                         BehTakst(7) = CStr(Math.Ceiling(BNum(rs.Fields("FKHon2").Value) / 100 * 20))
                                     End If
                                 End If
 
-                            ElseIf mod_Misc.IsFrikortRef15(CType(RefTyp, mod_Misc.RallavikNRefType15), "") Then
+                            ElseIf mod_Misc.IsFrikortRef15(CType(RefTyp, mod_Misc.OpusNRefType15), "") Then
                                 If FriKortBrukt Then
-                                    If (RefTyp = RallavikNRefType15.PerioB) Then
+                                    If (RefTyp = OpusNRefType15.PerioB) Then
                                         BehTakst(7) = CStr(BNum(rs.Fields("FKHon2").Value) - Decimal.Round(CDec(BNum(rs.Fields("FKHon2").Value))))
                                     Else
                                         BehTakst(7) = CStr(BNum(rs.Fields("FKHon2").Value) - Decimal.Round(CDec(BNum(rs.Fields("FKHon2").Value))))
@@ -595,7 +595,7 @@ Partial Public Class cls_HELFO
                             Else
                                 ' Vanlig takst
                                 If (DirekteOppgjorTVR = True) Then
-                                    If (RefTyp = RallavikNRefType15.TUF) OrElse (RefTyp = RallavikNRefType15.TUFKjort) Then
+                                    If (RefTyp = OpusNRefType15.TUF) OrElse (RefTyp = OpusNRefType15.TUFKjort) Then
                                         BehTakst(6) = CStr(0)
                                         BehTakst(5) = CStr(BNum(rs.Fields("FKHon").Value))
 
@@ -604,7 +604,7 @@ Partial Public Class cls_HELFO
                                         BehTakst(6) = CStr(0)
                                     End If
                                 Else
-                                    If (RefTyp = RallavikNRefType15.TUF) OrElse (RefTyp = RallavikNRefType15.TUFKjort) Then
+                                    If (RefTyp = OpusNRefType15.TUF) OrElse (RefTyp = OpusNRefType15.TUFKjort) Then
                                         BehTakst(6) = CStr(0)
                                         BehTakst(5) = CStr(BNum(rs.Fields("FKHon1").Value))
                                     Else
@@ -620,26 +620,26 @@ Partial Public Class cls_HELFO
                         ' Attrisjon and Hypo refund the full FKHon for the listed codes,
                         ' overriding the refund set above.
                         Select Case RefTyp
-                            Case RallavikNRefType15.Attrisjon, RallavikNRefType15.Hypo
+                            Case OpusNRefType15.Attrisjon, OpusNRefType15.Hypo
 
                                 Select Case BehTakst(4)
                                     Case "201", "202", "203", "204", "210", "211", "212", "301", "302", "303", "304", "306"
                                         BehTakst(6) = CStr(BNum(rs.Fields("FKHon").Value))
                                 End Select
 
-                            Case RallavikNRefType15.PerioB, RallavikNRefType15.PerioA
+                            Case OpusNRefType15.PerioB, OpusNRefType15.PerioA
 
                                 Select Case BehTakst(4)
 
                                     Case "423"
                                     Case "705", "706", "707"
-                                        If (RefTyp = RallavikNRefType15.PerioA) Then
+                                        If (RefTyp = OpusNRefType15.PerioA) Then
                                             BehTakst(7) = CStr(0)
                                         End If
 
                                     Case Else
                                         Select Case RefTyp
-                                            Case RallavikNRefType15.PerioB, RallavikNRefType15.PerioA
+                                            Case OpusNRefType15.PerioB, OpusNRefType15.PerioA
                                             Case Else
                                                 BehTakst(7) = CStr(0)
                                         End Select
@@ -663,7 +663,7 @@ Partial Public Class cls_HELFO
                                 End If
                             Case 10
 
-                            Case RallavikNRefType15.SAMK
+                            Case OpusNRefType15.SAMK
                                 Select Case BehTakst(4)
                                     Case "705", "706", "707"
                                         BehTakst(7) = CStr(0)
@@ -677,12 +677,12 @@ Partial Public Class cls_HELFO
                         ' refBasisBeløp is the second amount of the sum claim. For IsRefTakst17
                         ' types it adds the fee when frikort is used or the claim is BittF at 100;
                         ' otherwise it adds the refund. All other types add the fee.
-                        If mod_Misc.IsRefTakst17(CType(RefTyp, mod_Misc.RallavikNRefType15)) Then
+                        If mod_Misc.IsRefTakst17(CType(RefTyp, mod_Misc.OpusNRefType15)) Then
                             If FriKortBrukt Then
                                 refBasisBeløp = refBasisBeløp + BNum(BehTakst(5))
-                            ElseIf RefTyp = RallavikNRefType15.BittF And RefusjonOrto = 100 Then
+                            ElseIf RefTyp = OpusNRefType15.BittF And RefusjonOrto = 100 Then
                                 refBasisBeløp = refBasisBeløp + BNum(BehTakst(5))
-                            ElseIf RefTyp = RallavikNRefType15.BittF And Not RefusjonOrto = 100 Then
+                            ElseIf RefTyp = OpusNRefType15.BittF And Not RefusjonOrto = 100 Then
                                 refBasisBeløp = refBasisBeløp + BNum(BehTakst(6))
                             Else
                                 refBasisBeløp = refBasisBeløp + BNum(BehTakst(6))
@@ -692,7 +692,7 @@ Partial Public Class cls_HELFO
                         End If
                         ' With frikort, every type except BittF also adds the difference. A fee of
                         ' 300 with a difference of 20 then adds 320.
-                        If FriKortBrukt AndAlso RefTyp <> RallavikNRefType15.BittF Then
+                        If FriKortBrukt AndAlso RefTyp <> OpusNRefType15.BittF Then
                             refBasisBeløp = refBasisBeløp + BNum(BehTakst(7))
                         End If
 
@@ -705,16 +705,16 @@ Partial Public Class cls_HELFO
 
                     ' These checks use RefTyp as it stands after the loop, so a TUFKjort row read
                     ' at the end decides the outcome for the whole claim.
-                    If mod_Misc.IsRefTakst17(CType(RefTyp, mod_Misc.RallavikNRefType15)) = False Then
+                    If mod_Misc.IsRefTakst17(CType(RefTyp, mod_Misc.OpusNRefType15)) = False Then
                         diffHon = 0
                     End If
 
-                    If RefTyp = RallavikNRefType15.Hypo Or RefTyp = RallavikNRefType15.Attrisjon Or _
-                      RefTyp = RallavikNRefType15.Allergi Then diffHon = 0
+                    If RefTyp = OpusNRefType15.Hypo Or RefTyp = OpusNRefType15.Attrisjon Or _
+                      RefTyp = OpusNRefType15.Allergi Then diffHon = 0
 
-                    If RefTyp = RallavikNRefType15.TannskadeA Then diffHon = 0
-                    If RefTyp = RallavikNRefType15.RøntgenLege Then diffHon = 0
-                    If RefTyp = RallavikNRefType15.BittF Then diffHon = 0
+                    If RefTyp = OpusNRefType15.TannskadeA Then diffHon = 0
+                    If RefTyp = OpusNRefType15.RøntgenLege Then diffHon = 0
+                    If RefTyp = OpusNRefType15.BittF Then diffHon = 0
 
                     ' With frikort the difference is folded into the refunded amount and diffHon
                     ' is cleared. AddEnkeltregningSumKrav then receives 0 as its first amount.
@@ -737,7 +737,7 @@ Partial Public Class cls_HELFO
                     ' systems send no tooth element in that case.
                     If arrTanNr.Count = 0 Then
                         Select Case InsuranceSystem
-                            Case RallavikNInsuranceSystem.IS2026
+                            Case OpusNInsuranceSystem.IS2026
                                 arrTann = mod_Misc.Region(0)
                                 For i = 0 To arrTann.Count - 1
                                     sTann = CType(arrTann(i), String())
@@ -759,7 +759,7 @@ Partial Public Class cls_HELFO
                         TannNr = CType(arrTanNr(i), String())
                         Select Case InsuranceSystem
 
-                            Case RallavikNInsuranceSystem.IS2026
+                            Case OpusNInsuranceSystem.IS2026
                                 ' Under IS2026 a tooth number is joined with its surface, and jaw
                                 ' entries are sent as number and marker. Other systems skip
                                 ' entries whose number is not above 0.

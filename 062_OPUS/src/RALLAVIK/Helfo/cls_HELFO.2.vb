@@ -11,7 +11,7 @@ Imports RALLAVIK.GalbemexLink.Global
 Imports RALLAVIK.RallavikGlobal
 Imports Rallavik.BusinessLogic
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 Partial Public Class cls_HELFO
 
     ''' <summary>
@@ -19,7 +19,7 @@ Partial Public Class cls_HELFO
     ''' BehandlerKrav. Any runtime error jumps to ErrorHandler, which clears the error and ends
     ''' without a Return, so the caller gets Nothing instead.
     ''' </summary>
-    Public Function SkrivNoSamleregning14(ByVal BehandlerKrav As BehandlerKravHandler, ByVal FaktID As Long, ByVal InsuranceSystem As RallavikNInsuranceSystem, ByVal PrintRpt As Boolean, Optional ByVal TOCnode As String = "", Optional ByVal EDI As Boolean = False) As BehandlerKravHandler
+    Public Function SkrivNoSamleregning14(ByVal BehandlerKrav As BehandlerKravHandler, ByVal FaktID As Long, ByVal InsuranceSystem As OpusNInsuranceSystem, ByVal PrintRpt As Boolean, Optional ByVal TOCnode As String = "", Optional ByVal EDI As Boolean = False) As BehandlerKravHandler
         On Error GoTo ErrorHandler
 
         Dim RefusjonOrto As Double
@@ -152,7 +152,7 @@ Partial Public Class cls_HELFO
                 ' CInt of a Null ID raises an error, which ends the whole call in ErrorHandler.
                 If RolledBackRecord(CInt(Rs("ID").Value), Nothing) = False Then '!!!!!!!! Ignorer poster som narer er blitt tilbakefrt
                     Select Case Rs("Regningtype").Value
-                        Case RallavikNRefType14.PerioA, RallavikNRefType14.PerioB, RallavikNRefType14.SAMK, RallavikNRefType14.BittF
+                        Case OpusNRefType14.PerioA, OpusNRefType14.PerioB, OpusNRefType14.SAMK, OpusNRefType14.BittF
                             '!!!!!!!! SAMK, PerioA, PerioB og BittF med SVP-dato regnes hit
                             If BStr(Rs("PasFrikortDato").Value) <> "" Then
                                 Refusjon += BNum(Rs("Hon").Value)
@@ -162,28 +162,28 @@ Partial Public Class cls_HELFO
                                 End If
                             Else
                                 Select Case Rs("Regningtype").Value
-                                    Case RallavikNRefType14.PerioA
+                                    Case OpusNRefType14.PerioA
                                         PerioA += BNum(Rs("Hon").Value)
 
                                         If B Then
                                             UBO_170 -= BNum(Rs("Hon").Value)
                                         End If
 
-                                    Case RallavikNRefType14.PerioB
+                                    Case OpusNRefType14.PerioB
                                         PerioB += BNum(Rs("Hon").Value)
 
                                         If B Then
                                             UBO_180 -= BNum(Rs("Hon").Value)
                                         End If
 
-                                    Case RallavikNRefType14.SAMK
+                                    Case OpusNRefType14.SAMK
                                         SAMK += BNum(Rs("Hon").Value)
 
                                         If B Then
                                             UBO_40 -= BNum(Rs("Hon").Value)
                                         End If
 
-                                    Case RallavikNRefType14.BittF
+                                    Case OpusNRefType14.BittF
                                         BittF += BNum(Rs("Hon").Value)
 
                                         If B Then
@@ -192,42 +192,42 @@ Partial Public Class cls_HELFO
                                 End Select
                             End If
 
-                        Case RallavikNRefType14.sMT
+                        Case OpusNRefType14.sMT
                             sMT += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_10 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.YrkesSkade
+                        Case OpusNRefType14.YrkesSkade
                             YrkesSkade += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_20 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.Krigspensjon
+                        Case OpusNRefType14.Krigspensjon
                             Krigspensjon += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_27 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.IB
+                        Case OpusNRefType14.IB
                             IB += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_30 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.Kreft
+                        Case OpusNRefType14.Kreft
                             Kreft += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_70 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.Bitt
+                        Case OpusNRefType14.Bitt
                             ' Only RefusjonOrto 1 to 5 have a subtotal. A line with any other
                             ' value adds to no Bitt total but is still counted below.
                             RefusjonOrto = BNum(Rs("RefusjonOrto").Value)
@@ -269,77 +269,77 @@ Partial Public Class cls_HELFO
                                     End If
                             End Select
 
-                        Case RallavikNRefType14.TUF ' 100
+                        Case OpusNRefType14.TUF ' 100
                             TUF += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_100 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.LKGSpalte ' 50
+                        Case OpusNRefType14.LKGSpalte ' 50
                             LKGSpalte += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_50 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.TannskadeB ' 120
+                        Case OpusNRefType14.TannskadeB ' 120
                             TannskadeB += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_120 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.Attrisjon ' 130
+                        Case OpusNRefType14.Attrisjon ' 130
                             Attrisjon += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_130 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.Hypo ' 140
+                        Case OpusNRefType14.Hypo ' 140
                             Hypo += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_140 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.Allergi ' 150
+                        Case OpusNRefType14.Allergi ' 150
                             Allergi += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_150 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.TannskadeA ' 160
+                        Case OpusNRefType14.TannskadeA ' 160
                             TannskadeA += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_160 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.MEvne ' 80
+                        Case OpusNRefType14.MEvne ' 80
                             MEvne += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_80 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.ErklYrkesskade ' 71
+                        Case OpusNRefType14.ErklYrkesskade ' 71
                             ErklYrkesskade += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_71 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.RøntgenLege ' 210
+                        Case OpusNRefType14.RøntgenLege ' 210
                             RøntgenLege += BNum(Rs("Hon").Value)
 
                             If B Then
                                 UBO_210 -= BNum(Rs("Hon").Value)
                             End If
 
-                        Case RallavikNRefType14.Tanntap ' 72
+                        Case OpusNRefType14.Tanntap ' 72
                             Tanntap += BNum(Rs("Hon").Value)
 
                             If B Then

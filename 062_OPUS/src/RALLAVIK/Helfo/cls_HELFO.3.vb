@@ -1,4 +1,4 @@
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
     Partial Public Class cls_HELFO
 
         ' Journal og faktura
@@ -11,7 +11,7 @@ Namespace RALLAVIK.Helfo
         ''' amount. On any error execution jumps to feil, and the function falls off its end and
         ''' returns Nothing instead of BehandlerKrav.
         ''' </summary>
-        Public Function SkrivNoSamleregning15(BehandlerKrav As BehandlerKravHandler, FaktID As Long, InsuranceSystem As RallavikNInsuranceSystem, _
+        Public Function SkrivNoSamleregning15(BehandlerKrav As BehandlerKravHandler, FaktID As Long, InsuranceSystem As OpusNInsuranceSystem, _
                                               PrintRpt As Boolean, Optional TOCnode As String = "",
                                               Optional EDI As Boolean = False) As BehandlerKravHandler
             Dim GodkjentBelop As Double
@@ -102,10 +102,10 @@ Namespace RALLAVIK.Helfo
                             ' For these four categories, a line with a non-empty PasFrikortDato
                             ' goes to PasFri instead of to its own category sum.
                             Case _
-                            cls_HELFO.RallavikNRefType15.PerioA, _
-                            cls_HELFO.RallavikNRefType15.PerioB, _
-                            cls_HELFO.RallavikNRefType15.SAMK, _
-                            cls_HELFO.RallavikNRefType15.BittF
+                            cls_HELFO.OpusNRefType15.PerioA, _
+                            cls_HELFO.OpusNRefType15.PerioB, _
+                            cls_HELFO.OpusNRefType15.SAMK, _
+                            cls_HELFO.OpusNRefType15.BittF
 
                                 If BStr(rs2.Fields("PasFrikortDato").Value) <> "" Then
                                     PasFri = PasFri + BNum(rs2.Fields("Hon").Value)
@@ -116,25 +116,25 @@ Namespace RALLAVIK.Helfo
                                 Else
                                     ' Tannregningen oppdelt i PerioA, PerioB og SAMK
                                     Select Case rs2.Fields("Regningtype").Value
-                                        Case cls_HELFO.RallavikNRefType15.PerioA
+                                        Case cls_HELFO.OpusNRefType15.PerioA
                                             PerioA = PerioA + BNum(rs2.Fields("Hon").Value)
                                             ' Hvis kreditering ...
                                             If Wild Then
                                                 PerioATrans = PerioATrans - BNum(rs2.Fields("Hon").Value)
                                             End If
-                                        Case cls_HELFO.RallavikNRefType15.PerioB
+                                        Case cls_HELFO.OpusNRefType15.PerioB
                                             PerioB = PerioB + BNum(rs2.Fields("Hon").Value)
                                             ' Hvis kreditering ...
                                             If Wild Then
                                                 PerioBTrans = PerioBTrans - BNum(rs2.Fields("Hon").Value)
                                             End If
-                                        Case cls_HELFO.RallavikNRefType15.SAMK
+                                        Case cls_HELFO.OpusNRefType15.SAMK
                                             SAMK = SAMK + BNum(rs2.Fields("Hon").Value)
                                             ' Hvis kreditering ...
                                             If Wild Then
                                                 SAMKTrans = SAMKTrans - BNum(rs2.Fields("Hon").Value)
                                             End If
-                                        Case cls_HELFO.RallavikNRefType15.BittF
+                                        Case cls_HELFO.OpusNRefType15.BittF
                                             BittFace = BittFace + BNum(rs2.Fields("Hon").Value)
                                             ' Hvis kreditering ...
                                             If Wild Then
@@ -143,37 +143,37 @@ Namespace RALLAVIK.Helfo
                                     End Select
 
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.sMT
+                            Case cls_HELFO.OpusNRefType15.sMT
                                 SMS = SMS + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     SMSTrans = SMSTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.YrkesSkade
+                            Case cls_HELFO.OpusNRefType15.YrkesSkade
                                 YrkesSkade = YrkesSkade + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     YrkesSkadeTrans = YrkesSkadeTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.Krigspensjon
+                            Case cls_HELFO.OpusNRefType15.Krigspensjon
                                 Komp = Komp + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     KompTrans = KompTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.IB
+                            Case cls_HELFO.OpusNRefType15.IB
                                 IB = IB + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     IBTrans = IBTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.Kreft
+                            Case cls_HELFO.OpusNRefType15.Kreft
                                 Kreft = Kreft + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     KreftTrans = KreftTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.Bitt
+                            Case cls_HELFO.OpusNRefType15.Bitt
                                 ' Bitt lines are split by RefusjonOrto 1 to 5. Any other value
                                 ' adds to no category, but the line still counts in the total
                                 ' below.
@@ -209,67 +209,67 @@ Namespace RALLAVIK.Helfo
                                             RefrUtTrans = RefrUtTrans - BNum(rs2.Fields("Hon").Value)
                                         End If
                                 End Select
-                            Case cls_HELFO.RallavikNRefType15.TUF
+                            Case cls_HELFO.OpusNRefType15.TUF
                                 TUF = TUF + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     TUFTrans = TUFTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.LKGSpalte
+                            Case cls_HELFO.OpusNRefType15.LKGSpalte
                                 LKGSpalte = LKGSpalte + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     LKGSpalteTrans = LKGSpalteTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.TannskadeB
+                            Case cls_HELFO.OpusNRefType15.TannskadeB
                                 TannskadeB = TannskadeB + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     TannskadeBTrans = TannskadeBTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.Attrisjon
+                            Case cls_HELFO.OpusNRefType15.Attrisjon
                                 Attrisjon = Attrisjon + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     AttrisjonTrans = AttrisjonTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.Hypo
+                            Case cls_HELFO.OpusNRefType15.Hypo
                                 Hypo = Hypo + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     HypoTrans = HypoTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.Allergi
+                            Case cls_HELFO.OpusNRefType15.Allergi
                                 Allergi = Allergi + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     AllergiTrans = AllergiTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.TannskadeA
+                            Case cls_HELFO.OpusNRefType15.TannskadeA
                                 TannskadeA = TannskadeA + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     TannskadeATrans = TannskadeATrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.MEvne
+                            Case cls_HELFO.OpusNRefType15.MEvne
                                 MEvne = MEvne + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     MEvneTrans = MEvneTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.ErklYrkesskade
+                            Case cls_HELFO.OpusNRefType15.ErklYrkesskade
                                 ErklYrkesskade = ErklYrkesskade + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     ErklYrkesskadeTrans = ErklYrkesskadeTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.RøntgenLege
+                            Case cls_HELFO.OpusNRefType15.RøntgenLege
                                 Röntgen = Röntgen + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then
                                     RöntgenTrans = RöntgenTrans - BNum(rs2.Fields("Hon").Value)
                                 End If
-                            Case cls_HELFO.RallavikNRefType15.Tanntap
+                            Case cls_HELFO.OpusNRefType15.Tanntap
                                 Tanntap = Tanntap + BNum(rs2.Fields("Hon").Value)
                                 ' Hvis kreditering ...
                                 If Wild Then

@@ -12,7 +12,7 @@ Imports RALLAVIK.UI.General
 Imports RALLAVIK.Admin.EDISubs14
 Imports RALLAVIK.Admin
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 Partial Public Class cls_HELFO
 
     ''' <summary>
@@ -21,7 +21,7 @@ Partial Public Class cls_HELFO
     ''' negative, no queries run and the claim is registered with 0 items and 0 kroner. Any runtime
     ''' error jumps to ErrHandler, and the function then returns Nothing instead of BehandlerKrav.
     ''' </summary>
-    Public Function SkrivNoSamleregning19(BehandlerKrav As BehandlerKravHandler, FaktID As Long, InsuranceSystem As RallavikNInsuranceSystem, PrintRpt As Boolean, Optional TOCnode As String = "", Optional EDI As Boolean = False) As BehandlerKravHandler
+    Public Function SkrivNoSamleregning19(BehandlerKrav As BehandlerKravHandler, FaktID As Long, InsuranceSystem As OpusNInsuranceSystem, PrintRpt As Boolean, Optional TOCnode As String = "", Optional EDI As Boolean = False) As BehandlerKravHandler
         On Error GoTo ErrHandler
 
         Dim FraRID As Long, FraDate As String
@@ -151,7 +151,7 @@ Partial Public Class cls_HELFO
 
                 If RefusjonRef Then
                     Select Case RQ!Regningtype
-                        Case RallavikNRefType15.PerioA, RallavikNRefType15.PerioB, RallavikNRefType15.SAMK, RallavikNRefType15.BittF
+                        Case OpusNRefType15.PerioA, OpusNRefType15.PerioB, OpusNRefType15.SAMK, OpusNRefType15.BittF
                             ' For these four types, a non-empty PasFrikortDato sends the amount to
                             ' A11 instead of the type's own total.
                             If BStr(RQ!PasFrikortDato) <> "" Then
@@ -161,22 +161,22 @@ Partial Public Class cls_HELFO
                                 End If
                             Else
                                 Select Case RQ!Regningtype
-                                    Case RallavikNRefType15.PerioA
+                                    Case OpusNRefType15.PerioA
                                         A0 += BNum(RQ!Hon)
                                         If Refusjon Then
                                             A0PM -= BNum(RQ!Hon)
                                         End If
-                                    Case RallavikNRefType15.PerioB
+                                    Case OpusNRefType15.PerioB
                                         A1 += BNum(RQ!Hon)
                                         If Refusjon Then
                                             A1PM -= BNum(RQ!Hon)
                                         End If
-                                    Case RallavikNRefType15.SAMK
+                                    Case OpusNRefType15.SAMK
                                         A2 += BNum(RQ!Hon)
                                         If Refusjon Then
                                             A2PM -= BNum(RQ!Hon)
                                         End If
-                                    Case RallavikNRefType15.BittF
+                                    Case OpusNRefType15.BittF
                                         A7 += BNum(RQ!Hon)
                                         If Refusjon Then
                                             A7PM -= BNum(RQ!Hon)
@@ -184,33 +184,33 @@ Partial Public Class cls_HELFO
                                 End Select
                             End If
 
-                        Case RallavikNRefType15.sMT
+                        Case OpusNRefType15.sMT
                             A16 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A16PM -= BNum(RQ!Hon)
                             End If
 
-                        Case RallavikNRefType15.YrkesSkade
+                        Case OpusNRefType15.YrkesSkade
                             A17 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A17PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.Krigspensjon
+                        Case OpusNRefType15.Krigspensjon
                             A18 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A18PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.IB
+                        Case OpusNRefType15.IB
                             A13 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A13PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.Kreft
+                        Case OpusNRefType15.Kreft
                             A14 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A14PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.Bitt
+                        Case OpusNRefType15.Bitt
                             ' Bitt lines are split by RefusjonOrto. A value of 3 goes to A15, 5 to
                             ' A21, 2 to A4, 4 to A5 and 1 to A6. Any other value adds to no total.
                             Select Case BNum(RQ!RefusjonOrto)
@@ -241,61 +241,61 @@ Partial Public Class cls_HELFO
                                     End If
                             End Select
 
-                        Case RallavikNRefType15.TUF
+                        Case OpusNRefType15.TUF
                             A8 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A8PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.LKGSpalte
+                        Case OpusNRefType15.LKGSpalte
                             A19 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A19PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.TannskadeB
+                        Case OpusNRefType15.TannskadeB
                             A12 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A12PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.Attrisjon
+                        Case OpusNRefType15.Attrisjon
                             A3 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A3PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.Hypo
+                        Case OpusNRefType15.Hypo
                             A22 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A22PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.Allergi
+                        Case OpusNRefType15.Allergi
                             A23 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A23PM -= BNum(RQ!Hon)
                             End If
-                        Case RallavikNRefType15.TannskadeA
+                        Case OpusNRefType15.TannskadeA
                             A10 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A10PM -= BNum(RQ!Hon)
                             End If
 
-                        Case RallavikNRefType15.MEvne
+                        Case OpusNRefType15.MEvne
                             A9 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A9PM -= BNum(RQ!Hon)
                             End If
 
-                        Case RallavikNRefType15.ErklYrkesskade
+                        Case OpusNRefType15.ErklYrkesskade
                             A20 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A20PM -= BNum(RQ!Hon)
                             End If
 
-                        Case RallavikNRefType15.RøntgenLege
+                        Case OpusNRefType15.RøntgenLege
                             A25 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A25PM -= BNum(RQ!Hon)
                             End If
 
-                        Case RallavikNRefType15.Tanntap
+                        Case OpusNRefType15.Tanntap
                             A24 += BNum(RQ!Hon)
                             If Refusjon Then
                                 A24PM -= BNum(RQ!Hon)

@@ -5,7 +5,7 @@ Imports RALLAVIK.UI.General
 Imports RALLAVIK.UI.General.clsDataStore
 
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
     Partial Public Class cls_HELFO
 
         ''' <summary>
@@ -13,7 +13,7 @@ Namespace RALLAVIK.Helfo
         ''' is zero or negative, no query runs, so a claim with count 0 and amount 0 is still added.
         ''' </summary>
         Function SkrivNoSamleregning22(ByVal BehandlerKrav As BehandlerKravHandler, ByVal FaktID As Long, _
-                                       ByVal InsuranceSystem As RallavikNInsuranceSystem, ByVal PrintRpt As Boolean, Optional ByVal TOCnode As String = "", Optional ByVal EDI As Boolean = False) As BehandlerKravHandler
+                                       ByVal InsuranceSystem As OpusNInsuranceSystem, ByVal PrintRpt As Boolean, Optional ByVal TOCnode As String = "", Optional ByVal EDI As Boolean = False) As BehandlerKravHandler
             On Error GoTo Error_
             ' These locals hide the class fields of the same names, so the values read below never
             ' reach the fields BID and RID.
@@ -91,42 +91,42 @@ Namespace RALLAVIK.Helfo
                     Select Case tKassenRec.Fields("Regningtype").Value
                         ' For these four types, a non-empty PasFrikortDato sends the fee to
                         ' SumBittF instead of the type's own sum.
-                        Case RallavikNRefType15.PerioA, RallavikNRefType15.PerioB, RallavikNRefType15.SAMK, RallavikNRefType15.BittF
+                        Case OpusNRefType15.PerioA, OpusNRefType15.PerioB, OpusNRefType15.SAMK, OpusNRefType15.BittF
                             If BStr(tKassenRec.Fields("PasFrikortDato").Value) <> "" Then
                                 SumBittF = SumBittF + BNum(tKassenRec.Fields("Hon").Value)
                                 If hasPasFrikort Then SumBittFFSG = SumBittFFSG + BNum(tKassenRec.Fields("Hon").Value)
                             Else
                                 Select Case tKassenRec.Fields("Regningtype").Value
-                                    Case RallavikNRefType15.PerioA
+                                    Case OpusNRefType15.PerioA
                                         SumEp = SumEp + BNum(tKassenRec.Fields("Hon").Value)
                                         If hasPasFrikort Then SumEpFSG = SumEpFSG - BNum(tKassenRec.Fields("Hon").Value)
-                                    Case RallavikNRefType15.PerioB
+                                    Case OpusNRefType15.PerioB
                                         SumEpSG = SumEpSG + BNum(tKassenRec.Fields("Hon").Value)
                                         If hasPasFrikort Then SumEpSGFSG = SumEpSGFSG - BNum(tKassenRec.Fields("Hon").Value)
-                                    Case RallavikNRefType15.SAMK
+                                    Case OpusNRefType15.SAMK
                                         SumEpHA = SumEpHA + BNum(tKassenRec.Fields("Hon").Value)
                                         If hasPasFrikort Then SumEpHAFSG = SumEpHAFSG - BNum(tKassenRec.Fields("Hon").Value)
-                                    Case RallavikNRefType15.BittF
+                                    Case OpusNRefType15.BittF
                                         SumEpSt = SumEpSt + BNum(tKassenRec.Fields("Hon").Value)
                                         If hasPasFrikort Then SumEpStFSG = SumEpStFSG - BNum(tKassenRec.Fields("Hon").Value)
                                 End Select
                             End If
-                        Case RallavikNRefType15.sMT
+                        Case OpusNRefType15.sMT
                             SumSMT = SumSMT + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumSMTFSG = SumSMTFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.YrkesSkade
+                        Case OpusNRefType15.YrkesSkade
                             sumYS = sumYS + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumYSFSG = SumYSFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.Krigspensjon
+                        Case OpusNRefType15.Krigspensjon
                             SumKjeveBrudd = SumKjeveBrudd + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumKjeveBruddFSG = SumKjeveBruddFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.IB
+                        Case OpusNRefType15.IB
                             SumIB = SumIB + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumIBFSG = SumIBFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.Kreft
+                        Case OpusNRefType15.Kreft
                             SumKreft = SumKreft + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumKreftFSG = SumKreftFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.Bitt
+                        Case OpusNRefType15.Bitt
                             ' Bitt fees are split by RefusjonOrto. A value outside 1 to 5 lands in
                             ' no category sum, but it still reaches Sum below.
                             Select Case BNum(tKassenRec.Fields("RefusjonOrto").Value)
@@ -147,37 +147,37 @@ Namespace RALLAVIK.Helfo
                                     If hasPasFrikort Then SumProteseFSG = SumProteseFSG - BNum(tKassenRec.Fields("Hon").Value)
                             End Select
 
-                        Case RallavikNRefType15.TUF
+                        Case OpusNRefType15.TUF
                             SumTUF = SumTUF + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumTUFFSG = SumTUFFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.LKGSpalte
+                        Case OpusNRefType15.LKGSpalte
                             SumLabben = SumLabben + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumLabbenFSG = SumLabbenFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.TannskadeB
+                        Case OpusNRefType15.TannskadeB
                             SumTannskadeB = SumTannskadeB + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumTannskadeBFSG = SumTannskadeBFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.Attrisjon
+                        Case OpusNRefType15.Attrisjon
                             SumKGSpalte = SumKGSpalte + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumKGSpalteFSG = SumKGSpalteFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.Hypo
+                        Case OpusNRefType15.Hypo
                             SumHypo = SumHypo + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumHypoFSG = SumHypoFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.Allergi
+                        Case OpusNRefType15.Allergi
                             SumAllergi = SumAllergi + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumAllergiFSG = SumAllergiFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.TannskadeA
+                        Case OpusNRefType15.TannskadeA
                             SumTannskadeA = SumTannskadeA + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumTannskadeAFSG = SumTannskadeAFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.MEvne
+                        Case OpusNRefType15.MEvne
                             sumMevne = sumMevne + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then sumMevneFSG = sumMevneFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.ErklYrkesskade
+                        Case OpusNRefType15.ErklYrkesskade
                             SumErklYrkesskade = SumErklYrkesskade + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then SumErklYrkesskadeFSG = SumErklYrkesskadeFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.RøntgenLege
+                        Case OpusNRefType15.RøntgenLege
                             sumRøntgenLege = sumRøntgenLege + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then sumRøntgenLegeFSG = sumRøntgenLegeFSG - BNum(tKassenRec.Fields("Hon").Value)
-                        Case RallavikNRefType15.Tanntap
+                        Case OpusNRefType15.Tanntap
                             sumTanntap = sumTanntap + BNum(tKassenRec.Fields("Hon").Value)
                             If hasPasFrikort Then sumTanntapFSG = sumTanntapFSG - BNum(tKassenRec.Fields("Hon").Value)
                     End Select

@@ -7,14 +7,14 @@ Imports System.Threading.Thread
 Imports RALLAVIK.UI.General
 Imports System.ServiceModel
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 Partial Public Class cls_HELFO
 
     ''' <summary>
     ''' Fills BehandlerKrav with one claim for invoice FaktID and returns the same object. If any
     ''' step raises an error, the error is cleared and Nothing is returned instead.
     ''' </summary>
-    Public Function SkrivNoSamleregning23(ByVal BehandlerKrav As BehandlerKravHandler, ByVal FaktID As Long, ByVal InsuranceSystem As RallavikNInsuranceSystem, ByVal PrintRpt As Boolean, Optional ByVal TOCnode As String = "", Optional ByVal EDI As Boolean = False) As BehandlerKravHandler
+    Public Function SkrivNoSamleregning23(ByVal BehandlerKrav As BehandlerKravHandler, ByVal FaktID As Long, ByVal InsuranceSystem As OpusNInsuranceSystem, ByVal PrintRpt As Boolean, Optional ByVal TOCnode As String = "", Optional ByVal EDI As Boolean = False) As BehandlerKravHandler
         Dim FraddAv As Double
         Dim sMT As Double
         Dim YrF As Double
@@ -149,7 +149,7 @@ Partial Public Class cls_HELFO
                         ' Røntgen gets MEvne and RøntgenLege. A type matching no Case still counts
                         ' toward SumTotal and Tk_neste.
                         Select Case .Fields("Regningtype").Value
-                            Case RallavikNRefType15.PerioA, RallavikNRefType15.PerioB, RallavikNRefType15.SAMK, RallavikNRefType15.BittF
+                            Case OpusNRefType15.PerioA, OpusNRefType15.PerioB, OpusNRefType15.SAMK, OpusNRefType15.BittF
                                 ' For these four types, a line with a PasFrikortDato goes only to
                                 ' SumEgen and never to its category bucket.
                                 If BStr(.Fields("PasFrikortDato").Value) <> "" Then
@@ -159,7 +159,7 @@ Partial Public Class cls_HELFO
                                     End If
                                 Else
                                     Select Case .Fields("Regningtype").Value
-                                        Case RallavikNRefType15.PerioA
+                                        Case OpusNRefType15.PerioA
                                             FraddAv = FraddAv + BNum(.Fields("Hon").Value)
                                             If EDI = True Then
                                                 ' In EDI mode each Egen counterpart gets the
@@ -167,17 +167,17 @@ Partial Public Class cls_HELFO
                                                 ' FraddAv 500 and FraddAvEgen -500.
                                                 FraddAvEgen = FraddAvEgen - BNum(.Fields("Hon").Value)
                                             End If
-                                        Case RallavikNRefType15.PerioB
+                                        Case OpusNRefType15.PerioB
                                             sMT = sMT + BNum(.Fields("Hon").Value)
                                             If EDI = True Then
                                                 sMTEgen = sMTEgen - BNum(.Fields("Hon").Value)
                                             End If
-                                        Case RallavikNRefType15.SAMK
+                                        Case OpusNRefType15.SAMK
                                             YrF = YrF + BNum(.Fields("Hon").Value)
                                             If EDI = True Then
                                                 YFEgen = YFEgen - BNum(.Fields("Hon").Value)
                                             End If
-                                        Case RallavikNRefType15.BittF
+                                        Case OpusNRefType15.BittF
                                             Bitt = Bitt + BNum(.Fields("Hon").Value)
                                             If EDI = True Then
                                                 BittEgen = BittEgen - BNum(.Fields("Hon").Value)
@@ -185,32 +185,32 @@ Partial Public Class cls_HELFO
                                     End Select
                                 End If
 
-                            Case RallavikNRefType15.sMT
+                            Case OpusNRefType15.sMT
                                 TUF = TUF + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     TUFEgen = TUFEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.YrkesSkade
+                            Case OpusNRefType15.YrkesSkade
                                 LKG = LKG + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     LKGEgen = LKGEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.Krigspensjon
+                            Case OpusNRefType15.Krigspensjon
                                 EM = EM + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     EMEgen = EMEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.IB
+                            Case OpusNRefType15.IB
                                 Atr = Atr + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     AtrEgen = AtrEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.Kreft
+                            Case OpusNRefType15.Kreft
                                 Muskel = Muskel + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     MuskelEgen = MuskelEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.Bitt
+                            Case OpusNRefType15.Bitt
                                 ' The bucket is chosen by RefusjonOrto. A value outside OrtoA to
                                 ' OrtoE fills no Orto bucket but is still counted in the claim.
                                 Select Case BNum(.Fields("RefusjonOrto").Value)
@@ -241,57 +241,57 @@ Partial Public Class cls_HELFO
                                         End If
 
                                 End Select
-                            Case RallavikNRefType15.TUF
+                            Case OpusNRefType15.TUF
                                 ProteseT = ProteseT + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     ProteseEgen = ProteseEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.LKGSpalte
+                            Case OpusNRefType15.LKGSpalte
                                 slut = slut + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     slutEgen = slutEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.TannskadeB
+                            Case OpusNRefType15.TannskadeB
                                 EM = EM + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     EMEgen = EMEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.Attrisjon
+                            Case OpusNRefType15.Attrisjon
                                 Atr = Atr + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     AtrEgen = AtrEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.Hypo
+                            Case OpusNRefType15.Hypo
                                 Muskel = Muskel + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     MuskelEgen = MuskelEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.Allergi
+                            Case OpusNRefType15.Allergi
                                 MHals = MHals + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     MHalsEgen = MHalsEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.TannskadeA
+                            Case OpusNRefType15.TannskadeA
                                 EM = EM + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     EMEgen = EMEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.MEvne
+                            Case OpusNRefType15.MEvne
                                 Røntgen = Røntgen + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     RøntgenEgen = RøntgenEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.ErklYrkesskade
+                            Case OpusNRefType15.ErklYrkesskade
                                 Erk = Erk + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     ErkEgen = ErkEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.RøntgenLege
+                            Case OpusNRefType15.RøntgenLege
                                 Røntgen = Røntgen + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     RøntgenEgen = RøntgenEgen - BNum(.Fields("Hon").Value)
                                 End If
-                            Case RallavikNRefType15.Tanntap
+                            Case OpusNRefType15.Tanntap
                                 TannTap = TannTap + BNum(.Fields("Hon").Value)
                                 If EDI = True Then
                                     TannTapEgen = TannTapEgen - BNum(.Fields("Hon").Value)

@@ -17,18 +17,16 @@ Imports NoTrygd.Melding
 Imports NoTrygd.Faktura
 Imports RALLAVIK.Helfo.NoTrygd.JP
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 
 
     Partial Public Class cls_HELFO
-
-        Dim PID As Long
 
         ''' <summary>
         ''' Builds a form 25 claim from a journal entry by way of its settlement (TKassen) and that
         ''' settlement's claim entry. Returns BehandlerKrav, updated if a claim was built.
         ''' </summary>
-        Public Function SkrivNoTrygdRegning25(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As RallavikNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
+        Public Function SkrivNoTrygdRegning25(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
             On Error GoTo errHandler
             Dim sSQL As String
             Dim TvrID As Integer
@@ -74,7 +72,7 @@ errHandler:
         ''' <summary>
         ''' Same steps as SkrivNoTrygdRegning25, but builds a form 26 claim.
         ''' </summary>
-        Public Function SkrivNoTrygdRegning26(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As RallavikNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
+        Public Function SkrivNoTrygdRegning26(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False) As BehandlerKravHandler
             On Error GoTo errHandler
             Dim sSQL As String
             Dim TvrID As Integer

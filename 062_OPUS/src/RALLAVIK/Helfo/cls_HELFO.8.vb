@@ -7,7 +7,7 @@ Imports NewEDI
 Imports RALLAVIK.UI.General
 Imports PasientSentrisk
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 Partial Public Class cls_HELFO
 
     ''' <summary>
@@ -18,7 +18,7 @@ Partial Public Class cls_HELFO
     Public Function SkrivNoTrygdSkjema16(ByVal BehandlerKrav As BehandlerKravHandler, _
                                          ByVal jrID As Integer, _
                                          ByVal PrintRpt As Boolean, _
-                                         ByVal InsuranceSystem As RallavikNInsuranceSystem, _
+                                         ByVal InsuranceSystem As OpusNInsuranceSystem, _
                                          Optional ByVal bForce As Boolean = False, _
                                          Optional ByVal _kredit As Boolean = False)
         Dim TKasseID As Long
@@ -27,8 +27,8 @@ Partial Public Class cls_HELFO
         Dim NyPasient As Boolean
         Dim Refusjonsberettiget As Boolean
         Dim DirekteGiro As Boolean
-        Dim Behandlingstype As RallavikNRefType15
-        Dim Refusjons As RallavikNRefusion
+        Dim Behandlingstype As OpusNRefType15
+        Dim Refusjons As OpusNRefusion
         Dim ManglerIDkort As Boolean
         Dim RefOrtoProfil As Boolean = False
         Dim FritakKode() As String = New String(30) {}
@@ -215,7 +215,7 @@ Partial Public Class cls_HELFO
                     End If
 
                     ' 50% søskenmoderasjon og skjult refusjon fungerer ikke sammen. Fjerner 50% moderasjon.
-                    If RefOrtoProfil = True AndAlso (Refusjons = RallavikNRefusion.Ref60 Or Refusjons = RallavikNRefusion.Ref90) Then
+                    If RefOrtoProfil = True AndAlso (Refusjons = OpusNRefusion.Ref60 Or Refusjons = OpusNRefusion.Ref90) Then
                         refOgsaSøsken = "S"
                         SøskenModerasjon = "Søskenmoderasjon"
                     End If
@@ -256,24 +256,24 @@ Partial Public Class cls_HELFO
                         ' It is later compared with 100 for BittF.
                         tmpPrintRpt = BNum(rs.Fields("RefusjonOrto").Value)
 
-                        If Behandlingstype = RallavikNRefType15.Bitt Then
+                        If Behandlingstype = OpusNRefType15.Bitt Then
 
                             ' Orto-refusjon?
                             If RefOrtoProfil = False And tmpPrintRpt > 0 Then
                                 RefOrtoProfil = True
                                 Refusjons = tmpPrintRpt
 
-                                If Refusjons = RallavikNRefusion.Ref60 Or Refusjons = RallavikNRefusion.Ref90 Then
+                                If Refusjons = OpusNRefusion.Ref60 Or Refusjons = OpusNRefusion.Ref90 Then
                                     refOgsaSøsken = "S"
                                     SøskenModerasjon = "Søskenmoderasjon"
                                 End If
                             End If
                             ' 50% søskenmoderasjon og skjult refusjon fungerer ikke sammen. Fjerner 50% moderasjon.
-                            If RefOrtoProfil = True AndAlso (Refusjons <> RallavikNRefusion.Ref60 Or Refusjons <> RallavikNRefusion.Ref90) Then
+                            If RefOrtoProfil = True AndAlso (Refusjons <> OpusNRefusion.Ref60 Or Refusjons <> OpusNRefusion.Ref90) Then
                                 If tmpPrintRpt = 4 Or tmpPrintRpt = 5 Then
                                     Refusjons = tmpPrintRpt
 
-                                    If Refusjons = RallavikNRefusion.Ref60 Or Refusjons = RallavikNRefusion.Ref90 Then
+                                    If Refusjons = OpusNRefusion.Ref60 Or Refusjons = OpusNRefusion.Ref90 Then
                                         refOgsaSøsken = "S"
                                         SøskenModerasjon = "Søskenmoderasjon"
                                     End If
@@ -283,11 +283,11 @@ Partial Public Class cls_HELFO
                             ' For any type other than Bitt the ortho refund is dropped, so
                             ' OrthoRefund from the patient record only counts for Bitt.
                             RefOrtoProfil = False
-                            Refusjons = RallavikNRefusion.Ref0
+                            Refusjons = OpusNRefusion.Ref0
                         End If
 
 
-                        If Behandlingstype = RallavikNRefType15.Bitt Then
+                        If Behandlingstype = OpusNRefType15.Bitt Then
                             RefTypeTekst = RefTypeTekst & " - " & SettRefProsent(BNum(rs.Fields("RefusjonOrto").Value)) & "%"
                         End If
 
@@ -329,7 +329,7 @@ Partial Public Class cls_HELFO
                             ' rules and the SumE checks after the loop then treat the claim as
                             ' TUFKjort. Example: Refusjon 78 gives DiagnoseKode 3.
                             DiagnoseKode = CInt(rs.Fields("Refusjon").Value - 75)
-                            Behandlingstype = RallavikNRefType15.TUFKjort
+                            Behandlingstype = OpusNRefType15.TUFKjort
                         End If
 
                         ' Løpenummer på oppgavelinje
@@ -398,32 +398,32 @@ Partial Public Class cls_HELFO
                             Takst(8) = 1
                         End If
 
-                        If Behandlingstype = RallavikNRefType15.Bitt Then
+                        If Behandlingstype = OpusNRefType15.Bitt Then
                             ' Krever FLERE tanngrupper!!!
                             If DirekteOppgjor = True Then
                                 Takst(5) = BNum(rs.Fields("FKHon").Value)
                             Else
                                 Takst(5) = BNum(rs.Fields("FKHon1").Value)
                             End If
-                        ElseIf Behandlingstype = RallavikNRefType15.BittF And tmpPrintRpt = 100 Then
+                        ElseIf Behandlingstype = OpusNRefType15.BittF And tmpPrintRpt = 100 Then
                             If DirekteOppgjor = True Then
                                 Takst(5) = BNum(rs.Fields("FKHon").Value)
                             Else
                                 Takst(5) = BNum(rs.Fields("FKHon1").Value)
                             End If
-                        ElseIf Behandlingstype = RallavikNRefType15.BittF And tmpPrintRpt <> 100 Then
+                        ElseIf Behandlingstype = OpusNRefType15.BittF And tmpPrintRpt <> 100 Then
                             Takst(5) = BNum(rs.Fields("FKHon2").Value)
                             If DirekteOppgjor Then
                                 '  **** Kreditgiro '***
                                 If FrieBehandlinger = True Then
                                     If (BNum(Takst(5)) < BNum(rs.Fields("RefHon").Value)) Then
-                                        If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             Takst(6) = BNum(rs.Fields("FKHon").Value)
                                         Else
                                             Takst(6) = BNum(rs.Fields("FKHon").Value)
                                         End If
                                     Else
-                                        If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             ' Ref50 halves the refund per unit times count: RefHon
                                             ' 300 with count 2 gives 300.
                                             Takst(6) = BNum(rs.Fields("RefHon").Value) * BNum(Takst(8)) / 2
@@ -440,8 +440,8 @@ Partial Public Class cls_HELFO
                             End If
                         Else
                             Select Case Behandlingstype
-                                Case RallavikNRefType15.PerioB, 11, 12, RallavikNRefType15.Attrisjon, RallavikNRefType15.Hypo, RallavikNRefType15.Allergi, RallavikNRefType15.TannskadeA, RallavikNRefType15.RøntgenLege
-                                    If Behandlingstype = RallavikNRefType15.PerioB Then
+                                Case OpusNRefType15.PerioB, 11, 12, OpusNRefType15.Attrisjon, OpusNRefType15.Hypo, OpusNRefType15.Allergi, OpusNRefType15.TannskadeA, OpusNRefType15.RøntgenLege
+                                    If Behandlingstype = OpusNRefType15.PerioB Then
                                         Takst(7) = 0
                                     Else
                                         Takst(7) = BNum(rs.Fields("FKHon2").Value) - Round(CDec(BNum(rs.Fields("FKHon2").Value)))
@@ -452,14 +452,14 @@ Partial Public Class cls_HELFO
 
 
                                             If (BNum(Takst(5)) < BNum(rs.Fields("RefHon").Value)) Then
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
 
                                                     Takst(6) = Round(CDec(BNum(rs.Fields("FKHon").Value * BNum(Takst(8)))))
                                                 Else
                                                     Takst(6) = BNum(rs.Fields("FKHon").Value) * BNum(Takst(8))
                                                 End If
                                             Else
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     Takst(6) = Round(CDec(BNum(rs.Fields("FKHon2").Value) * BNum(Takst(8))))
                                                 Else
                                                     Takst(6) = BNum(rs.Fields("FKHon2").Value) * BNum(Takst(8))
@@ -468,13 +468,13 @@ Partial Public Class cls_HELFO
                                         Else
                                             If (BNum(Takst(5)) < BNum(rs.Fields("RefHon").Value)) Then
                                                 ' prisfastsatt
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     Takst(6) = Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(Takst(8)) / 2))
                                                 Else
                                                     Takst(6) = BNum(rs.Fields("FKHon").Value)
                                                 End If
                                             Else
-                                                If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                     Takst(6) = Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(Takst(8)) / 2))
                                                 Else
                                                     Takst(6) = BNum(rs.Fields("RefHon").Value) * BNum(Takst(8))
@@ -485,7 +485,7 @@ Partial Public Class cls_HELFO
                                     Else
 
                                         ' ******************   Regning **************************
-                                        If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                        If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                             Takst(6) = Round(CDec(BNum(rs.Fields("RefHon").Value) * BNum(Takst(8)) / 2))
                                         Else
                                             If Takst(5) < BNum(rs.Fields("RefHon").Value) Then
@@ -498,7 +498,7 @@ Partial Public Class cls_HELFO
                                         End If
 
                                     End If
-                                Case RallavikNRefType15.TUFKjort
+                                Case OpusNRefType15.TUFKjort
 
                                     If DirekteOppgjor = True Then
                                         ' FKHonFK and RefHonFR only have indices 0 to 30. A higher
@@ -534,7 +534,7 @@ Partial Public Class cls_HELFO
                             Takst(6) = BNum(Takst(5))
                             Takst(7) = 0
                         Else
-                            If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                            If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                                 Takst(7) = Round(CDec(BNum(Takst(5)))) - Round(CDec(BNum(Takst(6))))
                             Else
                                 Takst(7) = BNum(Takst(5)) - BNum(Takst(6))
@@ -542,13 +542,13 @@ Partial Public Class cls_HELFO
                         End If
                         ' Overstyrer refusjon for enkelte takser
                         If Takst(4) = "423" Or Takst(4) = "504" Then
-                            If IsRefTakst16(CType(Behandlingstype, mod_Misc.RallavikNRefType15)) Then
-                                If IsFrikortRef15(CType(Behandlingstype, mod_Misc.RallavikNRefType15), "") = True Then
+                            If IsRefTakst16(CType(Behandlingstype, mod_Misc.OpusNRefType15)) Then
+                                If IsFrikortRef15(CType(Behandlingstype, mod_Misc.OpusNRefType15), "") = True Then
                                     If FrieBehandlinger = True Then
                                         Takst(5) = 0
                                         If DirekteOppgjor = True Then    ' Kreditgiro
 
-                                            If Behandlingstype = RallavikNRefType15.PerioB Then
+                                            If Behandlingstype = OpusNRefType15.PerioB Then
                                                 Takst(7) = 0
                                             Else
                                                 Takst(7) = BNum(rs.Fields("FKHon2").Value) - Round(CDec(BNum(rs.Fields("FKHon2").Value)))
@@ -556,7 +556,7 @@ Partial Public Class cls_HELFO
                                             Takst(5) = BNum(rs.Fields("FKHon2").Value)
                                         Else   ' Regning
                                             Takst(6) = BNum(rs.Fields("FKHon2").Value) / 100 * 80
-                                            If Behandlingstype = RallavikNRefType15.PerioB Then
+                                            If Behandlingstype = OpusNRefType15.PerioB Then
                                                 Takst(7) = 0
                                             Else
                                                 Takst(7) = BNum(rs.Fields("FKHon2").Value) / 100 * 20
@@ -565,7 +565,7 @@ Partial Public Class cls_HELFO
                                     Else
                                         Takst(5) = 0
                                         Takst(6) = BNum(rs.Fields("FKHon2").Value) / 100 * 80
-                                        If Behandlingstype = RallavikNRefType15.PerioB Then
+                                        If Behandlingstype = OpusNRefType15.PerioB Then
                                             Takst(7) = 0
                                         Else
                                             Takst(7) = BNum(rs.Fields("FKHon2").Value) / 100 * 20
@@ -575,16 +575,16 @@ Partial Public Class cls_HELFO
                                 Else
                                     Takst(5) = 0
                                     Takst(6) = BNum(rs.Fields("FKHon2").Value) / 100 * 80
-                                    If Behandlingstype = RallavikNRefType15.PerioB Then
+                                    If Behandlingstype = OpusNRefType15.PerioB Then
                                         Takst(7) = 0
                                     Else
                                         Takst(7) = BNum(rs.Fields("FKHon2").Value) / 100 * 20
                                     End If
                                 End If
                             Else
-                                If IsFrikortRef15(CType(Behandlingstype, mod_Misc.RallavikNRefType15), "") = True Then
+                                If IsFrikortRef15(CType(Behandlingstype, mod_Misc.OpusNRefType15), "") = True Then
                                     If FrieBehandlinger = True Then
-                                        If Behandlingstype = RallavikNRefType15.PerioB Then
+                                        If Behandlingstype = OpusNRefType15.PerioB Then
                                             Takst(7) = 0
                                         Else
                                             ' This share is only the rounding remainder of FKHon2.
@@ -601,7 +601,7 @@ Partial Public Class cls_HELFO
                                     End If
                                 Else
                                     If DirekteOppgjor = True Then
-                                        If Behandlingstype = RallavikNRefType15.TUF OrElse Behandlingstype = RallavikNRefType15.TUFKjort Then
+                                        If Behandlingstype = OpusNRefType15.TUF OrElse Behandlingstype = OpusNRefType15.TUFKjort Then
                                             Takst(6) = 0
                                             Takst(5) = BNum(rs.Fields("FKHon").Value)
                                         Else
@@ -609,7 +609,7 @@ Partial Public Class cls_HELFO
                                             Takst(6) = 0
                                         End If
                                     Else
-                                        If Behandlingstype = RallavikNRefType15.TUF OrElse Behandlingstype = RallavikNRefType15.TUFKjort Then
+                                        If Behandlingstype = OpusNRefType15.TUF OrElse Behandlingstype = OpusNRefType15.TUFKjort Then
                                             Takst(6) = 0
                                             Takst(5) = BNum(rs.Fields("FKHon1").Value)
                                         Else
@@ -624,16 +624,16 @@ Partial Public Class cls_HELFO
                         ' These per-type rules run after the general settlement and after the
                         ' 423/504 override, so they decide the final values of each line.
                         Select Case Behandlingstype
-                            Case RallavikNRefType15.PerioB, RallavikNRefType15.PerioA
+                            Case OpusNRefType15.PerioB, OpusNRefType15.PerioA
                                 Select Case Takst(4)
                                     Case "423"
                                     Case "705", "706", "707"
                                         'Samarbeidsvansker i allmenntannhelsetjenesten
-                                        If Behandlingstype = RallavikNRefType15.PerioA Then
+                                        If Behandlingstype = OpusNRefType15.PerioA Then
                                             Takst(7) = 0
                                         End If
                                     Case Else
-                                        If Behandlingstype <> RallavikNRefType15.PerioA Then
+                                        If Behandlingstype <> OpusNRefType15.PerioA Then
                                             Takst(7) = 0
                                         End If
                                 End Select
@@ -654,7 +654,7 @@ Partial Public Class cls_HELFO
                                     End If
                                 End If
 
-                            Case RallavikNRefType15.SAMK
+                            Case OpusNRefType15.SAMK
                                 Select Case Takst(4)
 
                                     Case "705", "706", "707"
@@ -677,16 +677,16 @@ Partial Public Class cls_HELFO
                         '*************************************************
                         '*************************************************
 
-                        If IsRefTakst16(CType(Behandlingstype, mod_Misc.RallavikNRefType15)) Then
+                        If IsRefTakst16(CType(Behandlingstype, mod_Misc.OpusNRefType15)) Then
 
                             ' Endring 2012 med funksjonshemmede
                             If FrieBehandlinger = True Then
                                 dTakst = dTakst + BNum(Takst(5))
                             Else
                                 ' Endring 2012 med funksjonshemmede
-                                If Behandlingstype = RallavikNRefType15.BittF And tmpPrintRpt = 100 Then
+                                If Behandlingstype = OpusNRefType15.BittF And tmpPrintRpt = 100 Then
                                     dTakst = dTakst + BNum(Takst(5))
-                                ElseIf Behandlingstype = RallavikNRefType15.BittF And tmpPrintRpt <> 100 Then
+                                ElseIf Behandlingstype = OpusNRefType15.BittF And tmpPrintRpt <> 100 Then
                                     dTakst = dTakst + BNum(Takst(6))
                                 Else
                                     dTakst = dTakst + BNum(Takst(6))
@@ -699,7 +699,7 @@ Partial Public Class cls_HELFO
                         ' Postere kun egenandel ved direkteoppgjør
                         If FrieBehandlinger = True Then
                             ' Endring 2012 med funksjonshemmede
-                            If Behandlingstype = RallavikNRefType15.BittF Then
+                            If Behandlingstype = OpusNRefType15.BittF Then
                             Else
                                 dTakst = dTakst + BNum(Takst(7))
                             End If
@@ -714,16 +714,16 @@ Partial Public Class cls_HELFO
                     ' These checks use Behandlingstype as left by the last journal line, which may
                     ' be TUFKjort from the Refusjon check in the loop rather than the invoice's
                     ' Regningtype.
-                    If IsRefTakst16(CType(Behandlingstype, mod_Misc.RallavikNRefType15)) = False Then
+                    If IsRefTakst16(CType(Behandlingstype, mod_Misc.OpusNRefType15)) = False Then
                         SumE = 0
                     End If
-                    If (Behandlingstype = RallavikNRefType15.PerioB _
+                    If (Behandlingstype = OpusNRefType15.PerioB _
                    OrElse (Behandlingstype >= 19 And Behandlingstype <= 22) _
-                   OrElse Behandlingstype = RallavikNRefType15.RøntgenLege) Then
+                   OrElse Behandlingstype = OpusNRefType15.RøntgenLege) Then
 
                         SumE = 0
                     End If
-                    If Behandlingstype = RallavikNRefType15.BittF Then SumE = 0
+                    If Behandlingstype = OpusNRefType15.BittF Then SumE = 0
                     ' With a free card the patient-share total sent below is always 0.
                     If FrieBehandlinger = True Then
                         tD = SumH + SumE
@@ -751,7 +751,7 @@ Partial Public Class cls_HELFO
 
                     If Tanngrupper.Count = 0 Then
                         Select Case InsuranceSystem
-                            Case RallavikNInsuranceSystem.IS2016
+                            Case OpusNInsuranceSystem.IS2016
                                 Flater = mod_Misc.Region(0)
                                 For j = 0 To Flater.Count - 1
                                     Flatetakst = CType(Flater(j), String())
@@ -773,7 +773,7 @@ Partial Public Class cls_HELFO
 
                     For j = 0 To Tanngrupper.Count - 1
                         Select Case InsuranceSystem
-                            Case RallavikNInsuranceSystem.IS2016
+                            Case OpusNInsuranceSystem.IS2016
                                 Dim T() As String = CType(Tanngrupper(j), String())
 
                                 ' Under IS2016, tooth entries send tooth plus surface with the

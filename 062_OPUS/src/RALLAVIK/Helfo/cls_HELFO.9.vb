@@ -2,7 +2,7 @@ Imports System.Data.SqlClient   ' Namespace for å jobbe med MSSQL
 Imports RALLAVIK.MessageToolsIS18
 Imports RALLAVIK.MessageToolsIS17
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 
     Partial Public Class cls_HELFO
         ''' <summary>
@@ -11,7 +11,7 @@ Namespace RALLAVIK.Helfo
         ''' rates and sums. Any exception makes the function return Nothing. A jrID of 0 or less
         ''' returns BehandlerKrav untouched.
         ''' </summary>
-        Public Function SkrivNoTrygdSkjema17(BehandlerKrav As BehandlerKravHandler, jrID As Integer, PrintRpt As Boolean, InsuranceSystem As cls_HELFO.RallavikNInsuranceSystem, Optional bForce As Boolean = False, Optional _kredit As Boolean = False)
+        Public Function SkrivNoTrygdSkjema17(BehandlerKrav As BehandlerKravHandler, jrID As Integer, PrintRpt As Boolean, InsuranceSystem As cls_HELFO.OpusNInsuranceSystem, Optional bForce As Boolean = False, Optional _kredit As Boolean = False)
 
             ' Funksjon for å lage XML-skjema for 
 
@@ -56,11 +56,11 @@ Namespace RALLAVIK.Helfo
             Dim EGettTotal As Decimal
             Dim FKSum As Decimal
 
-            Dim RefType As RallavikNRefType15
+            Dim RefType As OpusNRefType15
             Dim Refusjon As Integer
 
             Dim OrthoRecord As Boolean
-            Dim OrthoRefund As cls_HELFO.RallavikNRefusion
+            Dim OrthoRefund As cls_HELFO.OpusNRefusion
 
             Dim DnrType As String
 
@@ -223,7 +223,7 @@ Namespace RALLAVIK.Helfo
                             FrikortType = "F"
                         End If
 
-                        If (OrthoRecord AndAlso (OrthoRefund = RallavikNRefusion.Ref60 Or OrthoRefund = RallavikNRefusion.Ref90)) Then
+                        If (OrthoRecord AndAlso (OrthoRefund = OpusNRefusion.Ref60 Or OrthoRefund = OpusNRefusion.Ref90)) Then
                             AnslagsKodeverk = "S"
                             AnslagsBeskrivelse = "Søskenmoderasjon"
                         End If
@@ -263,19 +263,19 @@ Namespace RALLAVIK.Helfo
 
                             ' For Bitt, the invoice's RefusjonOrto fills the ortho refund when the
                             ' patient record has none. Ref60 and Ref90 add the sibling discount.
-                            If RefType = RallavikNRefType15.Bitt Then
+                            If RefType = OpusNRefType15.Bitt Then
                                 If Not (OrthoRecord) And Refusjon > 0 Then
                                     OrthoRecord = True
                                     OrthoRefund = Refusjon
-                                    If (OrthoRefund = RallavikNRefusion.Ref60 Or OrthoRefund = RallavikNRefusion.Ref90) Then
+                                    If (OrthoRefund = OpusNRefusion.Ref60 Or OrthoRefund = OpusNRefusion.Ref90) Then
                                         AnslagsKodeverk = "S"
                                         AnslagsBeskrivelse = "Søskenmoderasjon"
                                     End If
                                 End If
 
-                                If (OrthoRecord) AndAlso ((OrthoRefund <> RallavikNRefusion.Ref60) Or (OrthoRefund <> RallavikNRefusion.Ref90)) AndAlso ((Refusjon = 4) Or Refusjon = 5) Then
+                                If (OrthoRecord) AndAlso ((OrthoRefund <> OpusNRefusion.Ref60) Or (OrthoRefund <> OpusNRefusion.Ref90)) AndAlso ((Refusjon = 4) Or Refusjon = 5) Then
                                     OrthoRefund = Refusjon
-                                    If (OrthoRefund = RallavikNRefusion.Ref60 Or OrthoRefund = RallavikNRefusion.Ref90) Then
+                                    If (OrthoRefund = OpusNRefusion.Ref60 Or OrthoRefund = OpusNRefusion.Ref90) Then
                                         AnslagsKodeverk = "S"
                                         AnslagsBeskrivelse = "Søskenmoderasjon"
                                     End If
@@ -283,10 +283,10 @@ Namespace RALLAVIK.Helfo
                             Else
                                 ' Ortho refund is cleared for every invoice type other than Bitt.
                                 OrthoRecord = False
-                                OrthoRefund = RallavikNRefusion.Ref0
+                                OrthoRefund = OpusNRefusion.Ref0
                             End If
 
-                            If RefType = RallavikNRefType15.Bitt Then
+                            If RefType = OpusNRefType15.Bitt Then
                                 RefTypeTxt = RefTypeTxt & " - " & SettRefProsent(BNum(tempRS("RefusjonOrto").Value)) & "%"
                             End If
 
@@ -327,7 +327,7 @@ Namespace RALLAVIK.Helfo
                             ' the loop also use it.
                             If BNum(tempRS("Refusjon").Value) >= 75 Then
                                 FornyRute = tempRS("Refusjon").Value - 75           ' FornyRute kommer ikke til å være til stede og utfylt i RALLAVIK NT per versjon 2.6.1
-                                RefType = RallavikNRefType15.TUFKjort
+                                RefType = OpusNRefType15.TUFKjort
                             End If
 
                             Beh(0) = CStr(I)
@@ -384,30 +384,30 @@ Namespace RALLAVIK.Helfo
                             End If
                             ' Direct settlement takes FKHon, otherwise FKHon1. FKHon2 is used for
                             ' BittF below 100 % and for the types listed below.
-                            If RefType = RallavikNRefType15.Bitt Then
+                            If RefType = OpusNRefType15.Bitt Then
                                 If Direkte Then
                                     Beh(5) = BNum(tempRS("FKHon").Value)
                                 Else
                                     Beh(5) = BNum(tempRS("FKHon1").Value)
                                 End If
-                            ElseIf RefType = RallavikNRefType15.BittF And Refusjon = 100 Then
+                            ElseIf RefType = OpusNRefType15.BittF And Refusjon = 100 Then
                                 If Direkte Then
                                     Beh(5) = BNum(tempRS("FKHon").Value)
                                 Else
                                     Beh(5) = BNum(tempRS("FKHon1").Value)
                                 End If
-                            ElseIf RefType = RallavikNRefType15.BittF And Refusjon <> 100 Then
+                            ElseIf RefType = OpusNRefType15.BittF And Refusjon <> 100 Then
                                 Beh(5) = BNum(tempRS("FKHon2").Value)
                                 If Direkte Then
                                     If PasMedFrikort Then
                                         If BNum(Beh(5)) < BNum(tempRS("RefHon").Value) Then
-                                            If tempRS("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                            If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 Beh(6) = BNum(tempRS("FKHon").Value)
                                             Else
                                                 Beh(6) = BNum(tempRS("FKHon").Value)
                                             End If
                                         Else
-                                            If tempRS("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                            If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 ' Ref50 halves RefHon times count, e.g. 800 × 2 / 2
                                                 ' = 800.
                                                 Beh(6) = BNum(tempRS("RefHon").Value) * BNum(Beh(8)) / 2
@@ -423,8 +423,8 @@ Namespace RALLAVIK.Helfo
                                 End If
                             Else
                                 Select Case RefType
-                                    Case RallavikNRefType15.PerioB, RallavikNRefType15.Bridge, RallavikNRefType15.Protesereparasjon, RallavikNRefType15.Attrisjon, RallavikNRefType15.Hypo, RallavikNRefType15.Allergi, RallavikNRefType15.TannskadeA, RallavikNRefType15.RøntgenLege
-                                        If RefType = RallavikNRefType15.PerioB Then
+                                    Case OpusNRefType15.PerioB, OpusNRefType15.Bridge, OpusNRefType15.Protesereparasjon, OpusNRefType15.Attrisjon, OpusNRefType15.Hypo, OpusNRefType15.Allergi, OpusNRefType15.TannskadeA, OpusNRefType15.RøntgenLege
+                                        If RefType = OpusNRefType15.PerioB Then
                                             Beh(7) = 0 ' 20 % for frikort. settes under.
                                         Else
                                             Beh(7) = BNum(tempRS("FKHon2").Value) - Math.Round(CDec(BNum(tempRS("FKHon2").Value)))
@@ -435,13 +435,13 @@ Namespace RALLAVIK.Helfo
                                         If Direkte Then
                                             If PasMedFrikort Then
                                                 If BNum(Beh(5)) < BNum(tempRS("RefHon").Value) Then
-                                                    If tempRS("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         Beh(6) = Math.Round(CDec(BNum(tempRS("FKHon").Value * BNum(Beh(8)))))
                                                     Else
                                                         Beh(6) = BNum(tempRS("FKHon").Value) * BNum(Beh(8))
                                                     End If
                                                 Else
-                                                    If tempRS("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         Beh(6) = Math.Round(CDec(BNum(tempRS("FKHon2").Value) * BNum(Beh(8))))
                                                     Else
                                                         Beh(6) = BNum(tempRS("FKHon2").Value) * BNum(Beh(8))
@@ -449,13 +449,13 @@ Namespace RALLAVIK.Helfo
                                                 End If
                                             Else
                                                 If BNum(Beh(5)) < BNum(tempRS("RefHon").Value) Then
-                                                    If tempRS("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         Beh(6) = Math.Round(CDec(BNum(tempRS("RefHon").Value) * BNum(Beh(8)) / 2))
                                                     Else
                                                         Beh(6) = BNum(tempRS("FKHon").Value)
                                                     End If
                                                 Else
-                                                    If tempRS("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         Beh(6) = Math.Round(CDec(BNum(tempRS("RefHon").Value) * BNum(Beh(8)) / 2))
                                                     Else
                                                         Beh(6) = BNum(tempRS("RefHon").Value) * BNum(Beh(8))
@@ -463,7 +463,7 @@ Namespace RALLAVIK.Helfo
                                                 End If
                                             End If
                                         Else
-                                            If tempRS("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                            If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 Beh(6) = Math.Round(CDec(BNum(tempRS("RefHon").Value) * BNum(Beh(8)) / 2)) ' FrikortTilfelle
                                             Else
                                                 If Beh(5) < BNum(tempRS("RefHon").Value) Then
@@ -475,7 +475,7 @@ Namespace RALLAVIK.Helfo
                                         End If
 
                                     ' TUFKjort lines never carry a refund.
-                                    Case RallavikNRefType15.TUFKjort
+                                    Case OpusNRefType15.TUFKjort
                                         If Direkte Then
                                             DpKode(I) = BNum(tempRS("FKHon").Value)
                                             Beh(5) = BNum(tempRS("FKHon").Value)
@@ -513,7 +513,7 @@ Namespace RALLAVIK.Helfo
                                 ' For Ref50 lines both amounts are rounded before the subtraction.
                                 ' Math.Round on Decimal rounds halves to even, so fee 1000.40 and
                                 ' refund 500.50 become 1000 and 500, which gives a share of 500.
-                                If tempRS("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                If tempRS("Refusjon").Value = OpusNRefusion.Ref50 Then
                                     ' Funkjsonsblokk: Takster til frikortrefusjon
                                     Beh(7) = Math.Round(CDec(BNum(Beh(5)))) - Math.Round(CDec(BNum(Beh(6))))
                                 Else
@@ -530,12 +530,12 @@ Namespace RALLAVIK.Helfo
                             '--------------------------------------------------------------------------------------------
                             If Beh(4) = "423" Or Beh(4) = "504" Then
                                 ' Helfo 1/2017: Takst til frikort flyttes fra rull 2 til rull 3 for disse takstene (423, 504)
-                                If IsRefTakst17(CType(RefType, mod_Misc.RallavikNRefType15)) Then
-                                    If IsFrikortRef15(CType(RefType, mod_Misc.RallavikNRefType15), "") Then
+                                If IsRefTakst17(CType(RefType, mod_Misc.OpusNRefType15)) Then
+                                    If IsFrikortRef15(CType(RefType, mod_Misc.OpusNRefType15), "") Then
                                         If PasMedFrikort Then ' Benyttes kun for frikortRefusjoner
                                             Beh(5) = 0
                                             If Direkte Then
-                                                If RefType = RallavikNRefType15.PerioB Then
+                                                If RefType = OpusNRefType15.PerioB Then
                                                     Beh(7) = 0
                                                 Else
                                                     Beh(7) = BNum(tempRS("FKHon2").Value) - Math.Round(CDec(BNum(tempRS("FKHon2").Value)))
@@ -547,7 +547,7 @@ Namespace RALLAVIK.Helfo
                                                 ' FKHon2, e.g. 1000 gives refund 800 and share 200.
                                                 ' For PerioB the share is 0.
                                                 Beh(6) = BNum(tempRS("FKHon2").Value) / 100 * 80  'Refusjon
-                                                If RefType = RallavikNRefType15.PerioB Then
+                                                If RefType = OpusNRefType15.PerioB Then
                                                     Beh(7) = 0
                                                 Else
                                                     Beh(7) = BNum(tempRS("FKHon2").Value) / 100 * 20
@@ -556,7 +556,7 @@ Namespace RALLAVIK.Helfo
                                         Else
                                             Beh(5) = 0
                                             Beh(6) = BNum(tempRS("FKHon2").Value) / 100 * 80  'Refusjon
-                                            If RefType = RallavikNRefType15.PerioB Then
+                                            If RefType = OpusNRefType15.PerioB Then
                                                 Beh(7) = 0
                                             Else
                                                 Beh(7) = BNum(tempRS("FKHon2").Value) / 100 * 20
@@ -565,17 +565,17 @@ Namespace RALLAVIK.Helfo
                                     Else
                                         Beh(5) = 0
                                         Beh(6) = BNum(tempRS("FKHon2").Value) / 100 * 80  'Refusjon
-                                        If RefType = RallavikNRefType15.PerioB Then
+                                        If RefType = OpusNRefType15.PerioB Then
                                             Beh(7) = 0
                                         Else
                                             Beh(7) = BNum(tempRS("FKHon2").Value) / 100 * 20
                                         End If
                                     End If
                                 Else
-                                    If IsFrikortRef15(CType(RefType, mod_Misc.RallavikNRefType15), "") Then
+                                    If IsFrikortRef15(CType(RefType, mod_Misc.OpusNRefType15), "") Then
                                         If PasMedFrikort Then
 
-                                            If RefType = RallavikNRefType15.PerioB Then
+                                            If RefType = OpusNRefType15.PerioB Then
                                                 Beh(7) = 0
                                             Else
                                                 Beh(7) = BNum(tempRS("FKHon2").Value) - Math.Round(CDec(BNum(tempRS("FKHon2").Value)))
@@ -589,7 +589,7 @@ Namespace RALLAVIK.Helfo
 
                                     Else
                                         If Direkte Then
-                                            If RefType = RallavikNRefType15.TUF Or RefType = RallavikNRefType15.TUFKjort Then
+                                            If RefType = OpusNRefType15.TUF Or RefType = OpusNRefType15.TUFKjort Then
                                                 Beh(6) = 0
                                                 Beh(5) = BNum(tempRS("FKHon").Value)
                                             Else
@@ -597,7 +597,7 @@ Namespace RALLAVIK.Helfo
                                                 Beh(6) = 0
                                             End If
                                         Else
-                                            If RefType = RallavikNRefType15.TUF Or RefType = RallavikNRefType15.TUFKjort Then
+                                            If RefType = OpusNRefType15.TUF Or RefType = OpusNRefType15.TUFKjort Then
                                                 Beh(6) = 0
                                                 Beh(5) = BNum(tempRS("FKHon1").Value)
                                             Else
@@ -615,21 +615,21 @@ Namespace RALLAVIK.Helfo
                             ' refund set for Attrisjon and Hypo codes is therefore not limited to
                             ' the fee.
                             Select Case RefType
-                                Case RallavikNRefType15.Attrisjon, RallavikNRefType15.Hypo
+                                Case OpusNRefType15.Attrisjon, OpusNRefType15.Hypo
                                     Select Case Beh(4)
                                         Case "201", "202", "203", "204", "210", "211", "212", "301", "302", "303", "304", "306"
                                             Beh(6) = BNum(tempRS("FKHon").Value)
                                     End Select
-                                Case RallavikNRefType15.PerioB, RallavikNRefType15.PerioA
+                                Case OpusNRefType15.PerioB, OpusNRefType15.PerioA
                                     ' For PerioA the share is kept except on 705-707. For PerioB
                                     ' it is kept only on 423 and 705-707. Every other code gets a
                                     ' share of 0.
                                     Select Case Beh(4)
                                         Case "423"
                                         Case "705", "706", "707"
-                                            If RefType = RallavikNRefType15.PerioA Then Beh(7) = 0
+                                            If RefType = OpusNRefType15.PerioA Then Beh(7) = 0
                                         Case Else
-                                            If RefType <> RallavikNRefType15.PerioA Then Beh(7) = 0
+                                            If RefType <> OpusNRefType15.PerioA Then Beh(7) = 0
                                     End Select
                                     ' Refusjon is stored in Beh(11) for code 501 so that the
                                     ' output loop still sends this line when its refund is 0.
@@ -649,7 +649,7 @@ Namespace RALLAVIK.Helfo
 
                                 Case 10  ' Spesialiserttannhelsehjelp
 
-                                Case RallavikNRefType15.SAMK
+                                Case OpusNRefType15.SAMK
                                     Select Case Beh(4)
                                         Case "705", "706", "707"  ' Overfører en funksjon på frittbeløpssum gjenstående tannbehandling
                                             Beh(7) = 0
@@ -665,13 +665,13 @@ Namespace RALLAVIK.Helfo
                             ' FrittBeløpSum adds the fee for frikort patients, for BittF at 100 %
                             ' and for non-refund rates. In the remaining refund-rate cases it adds
                             ' the refund.
-                            If IsRefTakst17(CType(RefType, mod_Misc.RallavikNRefType15)) Then
+                            If IsRefTakst17(CType(RefType, mod_Misc.OpusNRefType15)) Then
                                 If PasMedFrikort Then
                                     FrittBeløpSum = FrittBeløpSum + BNum(Beh(5))
                                 Else
-                                    If RefType = RallavikNRefType15.BittF And Refusjon = 100 Then
+                                    If RefType = OpusNRefType15.BittF And Refusjon = 100 Then
                                         FrittBeløpSum = FrittBeløpSum + BNum(Beh(5))
-                                    ElseIf RefType = RallavikNRefType15.BittF And Refusjon <> 100 Then
+                                    ElseIf RefType = OpusNRefType15.BittF And Refusjon <> 100 Then
                                         FrittBeløpSum = FrittBeløpSum + BNum(Beh(6))
                                     Else
                                         FrittBeløpSum = FrittBeløpSum + BNum(Beh(6))
@@ -682,7 +682,7 @@ Namespace RALLAVIK.Helfo
                             End If
 
                             ' Takk hvis pasienten har frikort og behandlingen er på egenandel-delen. 
-                            If PasMedFrikort = True AndAlso RefType <> RallavikNRefType15.BittF Then
+                            If PasMedFrikort = True AndAlso RefType <> OpusNRefType15.BittF Then
                                 FrittBeløpSum = FrittBeløpSum + BNum(Beh(7))
                             End If
 
@@ -695,20 +695,20 @@ Namespace RALLAVIK.Helfo
                         tempRS = Nothing
 
                         ' Fjerner egenandel for ikke frikort refusjoner
-                        If Not IsRefTakst17(CType(RefType, mod_Misc.RallavikNRefType15)) Then
+                        If Not IsRefTakst17(CType(RefType, mod_Misc.OpusNRefType15)) Then
                             EGettTotal = 0
                         End If
 
-                        If RefType = RallavikNRefType15.PerioB Or
-                            RefType = RallavikNRefType15.Attrisjon Or
-                            RefType = RallavikNRefType15.Hypo Or
-                            RefType = RallavikNRefType15.Allergi Or
-                            RefType = RallavikNRefType15.TannskadeA Or
-                            RefType = RallavikNRefType15.RøntgenLege Then
+                        If RefType = OpusNRefType15.PerioB Or
+                            RefType = OpusNRefType15.Attrisjon Or
+                            RefType = OpusNRefType15.Hypo Or
+                            RefType = OpusNRefType15.Allergi Or
+                            RefType = OpusNRefType15.TannskadeA Or
+                            RefType = OpusNRefType15.RøntgenLege Then
                             EGettTotal = 0
                         End If
 
-                        If RefType = RallavikNRefType15.BittF Then
+                        If RefType = OpusNRefType15.BittF Then
                             EGettTotal = 0
                         End If
 
@@ -732,7 +732,7 @@ Namespace RALLAVIK.Helfo
                         If TakstListe.Count = 0 Then
 
                             Select Case InsuranceSystem
-                                Case RallavikNInsuranceSystem.IS2017
+                                Case OpusNInsuranceSystem.IS2017
                                     RegionListe = Region(0)
                                     For I = 0 To RegionListe.Count - 1
                                         Regionen = RegionListe.Item(I)
@@ -752,7 +752,7 @@ Namespace RALLAVIK.Helfo
 
                         For I = 0 To TakstListe.Count - 1
                             Select Case InsuranceSystem
-                                Case RallavikNInsuranceSystem.IS2017
+                                Case OpusNInsuranceSystem.IS2017
                                     Dim BehArr1 As String() = TakstListe.Item(I)
 
                                     ' IS2017 sends a tooth as number plus surface, while jaw

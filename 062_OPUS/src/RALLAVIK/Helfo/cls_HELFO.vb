@@ -1,24 +1,14 @@
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 Partial Public Class cls_HELFO
 
-    Dim pubCID As Long
-    Dim pubWID As Long
-    Dim Con As ADODB.Connection
-    Dim BID As Long
-    Dim RID As Long
-    Dim bankAccount As String
-    ''' <summary>
-    ''' FraDato and TilDato are class fields. When an invoice has no joined lines, or FaktID is not
-    ''' positive, they keep the period from the previous call on the same instance.
-    ''' </summary>
-    Dim FraDato As Date
-    Dim TilDato As Date
+    ' FraDato and TilDato are class fields. When an invoice has no joined lines, or FaktID is not
+    ' positive, they keep the period from the previous call on the same instance.
 
     ''' <summary>
     ''' This builds one claim for the invoice FaktID and appends it to BehandlerKrav. Only active
     ''' lines are summed. On any error it returns Nothing, even though the batch was passed in.
     ''' </summary>
-    Public Function SkrivNoSamleregning13(ByVal BehandlerKrav As BehandlerKravHandler, ByVal FaktID As Long, ByVal InsuranceSystem As RallavikNInsuranceSystem, ByVal PrintRpt As Boolean, _
+    Public Function SkrivNoSamleregning13(ByVal BehandlerKrav As BehandlerKravHandler, ByVal FaktID As Long, ByVal InsuranceSystem As OpusNInsuranceSystem, ByVal PrintRpt As Boolean, _
                                           Optional ByVal TOCnode As String = "", Optional ByVal EDI As Boolean = False) As BehandlerKravHandler
         ' From here on, any failure skips the rest of the method, including adding the claim to
         ' the batch.
@@ -153,7 +143,7 @@ Partial Public Class cls_HELFO
                         ' Cases match on the value of the RegningType column. A type not listed
                         ' here adds to no category sum, but the line is still counted in the total
                         ' below.
-                        Case RallavikNRefType09.PerioA, RallavikNRefType09.PerioB, RallavikNRefType09.SAMK, RallavikNRefType09.BittF
+                        Case OpusNRefType09.PerioA, OpusNRefType09.PerioB, OpusNRefType09.SAMK, OpusNRefType09.BittF
 
                             ' For these four types, a patient exemption card date moves the fee to
                             ' TorTann. The fee is then left out of its own category sum, but it
@@ -166,21 +156,21 @@ Partial Public Class cls_HELFO
                                 End If
                             Else
                                 Select Case rs.Fields("Regningtype").Value
-                                    Case RallavikNRefType09.PerioA
+                                    Case OpusNRefType09.PerioA
                                         PeriodeA = PeriodeA + BNum(rs.Fields("Hon").Value)
                                         'ONR4413 Ikke regnings-ID ved ekstra-linje
                                         If RekvNoInKravadv Then
                                             'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                             PeriodeAKI = PeriodeAKI - BNum(rs.Fields("Hon").Value)
                                         End If
-                                    Case RallavikNRefType09.PerioB
+                                    Case OpusNRefType09.PerioB
                                         PeriodeB = PeriodeB + BNum(rs.Fields("Hon").Value)
                                         'ONR4413 Ikke regnings-ID ved ekstra-linje
                                         If RekvNoInKravadv Then
                                             'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                             PeriodeBKI = PeriodeBKI - BNum(rs.Fields("Hon").Value)
                                         End If
-                                    Case RallavikNRefType09.SAMK
+                                    Case OpusNRefType09.SAMK
                                         SAMK = SAMK + BNum(rs.Fields("Hon").Value)
                                         'ONR4413 Ikke regnings-ID ved ekstra-linje
                                         If RekvNoInKravadv Then
@@ -188,7 +178,7 @@ Partial Public Class cls_HELFO
                                             SAMKKI = SAMKKI - BNum(rs.Fields("Hon").Value)
                                         End If
                                         ' Bittfritak
-                                    Case RallavikNRefType09.BittF
+                                    Case OpusNRefType09.BittF
                                         BittFritak = BittFritak + BNum(rs.Fields("Hon").Value)
                                         'ONR4413 Ikke regnings-ID ved ekstra-linje
                                         If RekvNoInKravadv Then
@@ -198,35 +188,35 @@ Partial Public Class cls_HELFO
                                 End Select
                             End If
 
-                        Case RallavikNRefType09.SMT
+                        Case OpusNRefType09.SMT
                             SMT = SMT + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 SMTKI = SMTKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.Yrkesskade
+                        Case OpusNRefType09.Yrkesskade
                             YrkesSkade = YrkesSkade + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 YrkesskadeKI = YrkesskadeKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.Krigspensjon
+                        Case OpusNRefType09.Krigspensjon
                             Krigspensjon = Krigspensjon + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 KrigspensjonKI = KrigspensjonKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.IB
+                        Case OpusNRefType09.IB
                             IB = IB + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 IBKI = IBKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.Kreft
+                        Case OpusNRefType09.Kreft
                             Kreft = Kreft + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
@@ -234,7 +224,7 @@ Partial Public Class cls_HELFO
                                 KreftKI = KreftKI - BNum(rs.Fields("Hon").Value)
                             End If
                             ' 06.01.06 ONR7708 - Kreft Bittporto
-                        Case RallavikNRefType09.Bitt
+                        Case OpusNRefType09.Bitt
                             ' Only RefusjonOrto values 1 to 5 have a bucket. Any other value,
                             ' including an empty field read as 0, leaves the fee out of every Bitt
                             ' sum.
@@ -275,42 +265,42 @@ Partial Public Class cls_HELFO
                                         KreftBittPorto1KI = KreftBittPorto1KI - BNum(rs.Fields("Hon").Value)
                                     End If
                             End Select
-                        Case RallavikNRefType09.TUF
+                        Case OpusNRefType09.TUF
                             Tannfup = Tannfup + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 TUFKI = TUFKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.LKGSpalte
+                        Case OpusNRefType09.LKGSpalte
                             LKGSpalte = LKGSpalte + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 LKGSpalteKI = LKGSpalteKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.TannskadeB
+                        Case OpusNRefType09.TannskadeB
                             TannskadeB = TannskadeB + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 TannskadeBKI = TannskadeBKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.Attrisjon
+                        Case OpusNRefType09.Attrisjon
                             Attrisjon = Attrisjon + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 AttrisjonKI = AttrisjonKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.Hypo
+                        Case OpusNRefType09.Hypo
                             Hypo = Hypo + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 HypoKI = HypoKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.Allergi
+                        Case OpusNRefType09.Allergi
                             Allergi = Allergi + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
@@ -318,28 +308,28 @@ Partial Public Class cls_HELFO
                                 AllergiKI = AllergiKI - BNum(rs.Fields("Hon").Value)
                             End If
 
-                        Case RallavikNRefType09.TannskadeA
+                        Case OpusNRefType09.TannskadeA
                             TannskadeA = TannskadeA + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 TannskadeAKI = TannskadeAKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.MEvne
+                        Case OpusNRefType09.MEvne
                             MEvne = MEvne + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 MEvneKI = MEvneKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.ErklYrkesskade
+                        Case OpusNRefType09.ErklYrkesskade
                             ErklYrkesskade = ErklYrkesskade + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
                                 'Ikke signert kravreferanse fra brukeren ønskes tatt med på regningen fra og med 01.10.2002
                                 ErklYrkesskadeKI = ErklYrkesskadeKI - BNum(rs.Fields("Hon").Value)
                             End If
-                        Case RallavikNRefType09.RøntgenLege
+                        Case OpusNRefType09.RøntgenLege
                             Rontgen = Rontgen + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then
@@ -348,7 +338,7 @@ Partial Public Class cls_HELFO
                             End If
                         ' This case compares the same column against a value from the 13
                         ' enumeration, while all the other cases use the 09 enumeration.
-                        Case RallavikNRefType13.US75år
+                        Case OpusNRefType13.US75år
                             us75årsRabatt = us75årsRabatt + BNum(rs.Fields("Hon").Value)
                             'ONR4413 Ikke regnings-ID ved ekstra-linje
                             If RekvNoInKravadv Then

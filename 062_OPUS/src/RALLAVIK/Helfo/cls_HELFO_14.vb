@@ -10,7 +10,7 @@ Imports RALLAVIK.BusinessLogic
 Imports Rallavik.BusinessLogic.RallavikBLHelper
 Imports Rallavik.MessageTools
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
     Partial Public Class cls_HELFO
 
 
@@ -21,7 +21,7 @@ Namespace RALLAVIK.Helfo
         ''' Fills BehandlerKrav for the bill linked to journal line jrID and returns it. PrintRpt
         ''' and bForce are not read here.
         ''' </summary>
-        Function SkrivNoTrygdSkjema14(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As RallavikNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False)
+        Function SkrivNoTrygdSkjema14(ByVal BehandlerKrav As BehandlerKravHandler, ByVal jrID As Integer, ByVal PrintRpt As Boolean, ByVal InsuranceSystem As OpusNInsuranceSystem, Optional ByVal bForce As Boolean = False, Optional ByVal _kredit As Boolean = False)
 
             Dim RSPas As ADODB.Recordset
             Dim RsP As ADODB.Recordset
@@ -51,7 +51,7 @@ Namespace RALLAVIK.Helfo
             Dim SisteBehDato As String
             Dim HovedDialogId As String
             Dim RefTotDeromOver75 As Integer
-            Dim RefusjonOrtoGrad As RallavikNRefusion
+            Dim RefusjonOrtoGrad As OpusNRefusion
             Dim RefusjonOrto As Integer
 
             Dim VedlegTypeKode As String
@@ -67,7 +67,7 @@ Namespace RALLAVIK.Helfo
             Dim RegType As String = ""
             Dim Rettighet As Boolean
             Dim Oppgjørsform As Boolean
-            Dim RefType14 As RallavikNRefType14
+            Dim RefType14 As OpusNRefType14
             Dim RepNr As String
             Dim TVRNr As String
 
@@ -213,7 +213,7 @@ Namespace RALLAVIK.Helfo
                         ' Grades Ref60 and Ref90 mark the claim with the sibling-discount
                         ' attachment code "S".
                         If ortoPatRefusjon Then
-                            If RefusjonOrtoGrad = RallavikNRefusion.Ref60 Or RefusjonOrtoGrad = RallavikNRefusion.Ref90 Then
+                            If RefusjonOrtoGrad = OpusNRefusion.Ref60 Or RefusjonOrtoGrad = OpusNRefusion.Ref90 Then
                                 VedlegTypeKode = "S"
                                 VedlegTypeTekst = "Søskenmoderasjon"
                             End If
@@ -256,13 +256,13 @@ Namespace RALLAVIK.Helfo
                             ' Ortho refund applies only to Bitt bills; all other types clear it.
                             ' When the patient record has no ortho flag, the bill's RefusjonOrto
                             ' is used if it is above 0.
-                            If RefType14 = RallavikNRefType14.Bitt Then
+                            If RefType14 = OpusNRefType14.Bitt Then
                                 If ortoPatRefusjon = False And RefusjonOrto > 0 Then
                                     ortoPatRefusjon = True
                                     RefusjonOrtoGrad = RefusjonOrto
 
-                                    If RefusjonOrtoGrad = RallavikNRefusion.Ref60 _
-                                    Or RefusjonOrtoGrad = RallavikNRefusion.Ref90 Then
+                                    If RefusjonOrtoGrad = OpusNRefusion.Ref60 _
+                                    Or RefusjonOrtoGrad = OpusNRefusion.Ref90 Then
 
                                         VedlegTypeKode = "S"
                                         VedlegTypeTekst = "Søskenmoderasjon"
@@ -272,15 +272,15 @@ Namespace RALLAVIK.Helfo
                                 End If
 
                                 If ortoPatRefusjon Then
-                                    If RefusjonOrtoGrad <> RallavikNRefusion.Ref60 _
-                                    Or RefusjonOrtoGrad <> RallavikNRefusion.Ref90 Then
+                                    If RefusjonOrtoGrad <> OpusNRefusion.Ref60 _
+                                    Or RefusjonOrtoGrad <> OpusNRefusion.Ref90 Then
 
                                         ' Bill values 4 and 5 replace the grade taken from the
                                         ' patient record.
                                         If RefusjonOrto = 4 Or RefusjonOrto = 5 Then
                                             RefusjonOrtoGrad = RefusjonOrto
-                                            If RefusjonOrtoGrad = RallavikNRefusion.Ref60 _
-                                            Or RefusjonOrtoGrad = RallavikNRefusion.Ref90 Then
+                                            If RefusjonOrtoGrad = OpusNRefusion.Ref60 _
+                                            Or RefusjonOrtoGrad = OpusNRefusion.Ref90 Then
 
                                                 VedlegTypeKode = "S"
                                                 VedlegTypeTekst = "Søskenmoderasjon"
@@ -297,7 +297,7 @@ Namespace RALLAVIK.Helfo
 
 
                             Select Case RefType14
-                                Case RallavikNRefType14.Bitt
+                                Case OpusNRefType14.Bitt
 
                                     ' Bitt bills get the refund percent appended to the type text.
                                     RegType = RegType & " - " & SettRefProsent(BNum(rs("RefusjonOrto").Value)) & "%"
@@ -347,7 +347,7 @@ Namespace RALLAVIK.Helfo
                             ' RefTotDeromOver75 at 5.
                             If BNum(rs("Refusjon").Value) >= 75 Then
                                 RefTotDeromOver75 = rs("Refusjon").Value - 75
-                                RefType14 = RallavikNRefType14.TUFKjort
+                                RefType14 = OpusNRefType14.TUFKjort
                             End If
 
                             _tmpArr(0) = i
@@ -417,7 +417,7 @@ Namespace RALLAVIK.Helfo
 
                             ' Bitt takes the fee from FKHon with direct settlement, otherwise from
                             ' FKHon1, and sets no refund here.
-                            If RefType14 = RallavikNRefType14.Bitt Then
+                            If RefType14 = OpusNRefType14.Bitt Then
                                 If DirekteOppgjør = True Then
 
                                     _tmpArr(5) = BNum(rs("FKHon").Value)
@@ -427,7 +427,7 @@ Namespace RALLAVIK.Helfo
                                     _tmpArr(5) = BNum(rs("FKHon1").Value)
 
                                 End If
-                            ElseIf RefType14 = RallavikNRefType14.BittF _
+                            ElseIf RefType14 = OpusNRefType14.BittF _
                             And RefusjonOrto = 100 Then
 
 
@@ -442,7 +442,7 @@ Namespace RALLAVIK.Helfo
                                     _tmpArr(5) = BNum(rs("FKHon1").Value)
                                 End If
 
-                            ElseIf RefType14 = RallavikNRefType14.BittF _
+                            ElseIf RefType14 = OpusNRefType14.BittF _
                             And RefusjonOrto <> 100 Then
 
                                 ' BittF below 100 percent takes the fee from FKHon2. The refund
@@ -453,13 +453,13 @@ Namespace RALLAVIK.Helfo
                                 If DirekteOppgjør = True Then
                                     If Frikort = True Then
                                         If BNum(_tmpArr(5)) < BNum(rs("RefHon").Value) Then
-                                            If rs("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                            If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 _tmpArr(6) = BNum(rs("FKHon").Value)
                                             Else
                                                 _tmpArr(6) = BNum(rs("FKHon").Value)
                                             End If
                                         Else
-                                            If rs("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                            If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 ' Ref50 halves refund times count without rounding.
                                                 ' For example, RefHon 300 with count 2 gives 300.
                                                 _tmpArr(6) = BNum(rs("RefHon").Value) * BNum(_tmpArr(8)) / 2
@@ -480,10 +480,10 @@ Namespace RALLAVIK.Helfo
                                 End If
 
                             Else
-                                If RefType14 = RallavikNRefType14.PerioA OrElse RefType14 = RallavikNRefType14.PerioB OrElse RefType14 = RallavikNRefType14.TUF OrElse RefType14 = RallavikNRefType14.TUFKjort OrElse RefType14 = RallavikNRefType14.RøntgenLege _
-                                OrElse RefType14 = RallavikNRefType14.Attrisjon OrElse RefType14 = RallavikNRefType14.Hypo OrElse RefType14 = RallavikNRefType14.Allergi OrElse RefType14 = RallavikNRefType14.TannskadeA Then
+                                If RefType14 = OpusNRefType14.PerioA OrElse RefType14 = OpusNRefType14.PerioB OrElse RefType14 = OpusNRefType14.TUF OrElse RefType14 = OpusNRefType14.TUFKjort OrElse RefType14 = OpusNRefType14.RøntgenLege _
+                                OrElse RefType14 = OpusNRefType14.Attrisjon OrElse RefType14 = OpusNRefType14.Hypo OrElse RefType14 = OpusNRefType14.Allergi OrElse RefType14 = OpusNRefType14.TannskadeA Then
 
-                                    If rs("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                    If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         ' This keeps only the fraction lost by rounding the fee.
                                         ' For example, FKHon2 123.40 gives 0.40, and 123.60 gives
                                         ' -0.40.
@@ -496,7 +496,7 @@ Namespace RALLAVIK.Helfo
                                     End If
                                     ' TUFKjort sends the whole fee with refund 0, so the patient
                                     ' share becomes the full fee.
-                                    If RefType14 = RallavikNRefType14.TUFKjort Then
+                                    If RefType14 = OpusNRefType14.TUFKjort Then
 
                                         If DirekteOppgjør = True Then
                                             sTekst(i) = BNum(rs("FKHon").Value)
@@ -517,7 +517,7 @@ Namespace RALLAVIK.Helfo
                                                 If BNum(_tmpArr(5)) < BNum(rs("RefHon").Value) Then
 
 
-                                                    If rs("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         ' Ref50 halves refund times count, then rounds. For
                                                         ' example, RefHon 125 with count 3 gives 187.5,
                                                         ' which rounds to 188.
@@ -530,7 +530,7 @@ Namespace RALLAVIK.Helfo
                                                 Else
 
 
-                                                    If rs("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         _tmpArr(6) = Math.Round(CDec(BNum(rs("FKHon2").Value) * BNum(_tmpArr(8))))
 
                                                     Else
@@ -544,7 +544,7 @@ Namespace RALLAVIK.Helfo
                                                 If BNum(_tmpArr(5)) < BNum(rs("RefHon").Value) Then
 
 
-                                                    If rs("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
 
                                                         _tmpArr(6) = Math.Round(CDec(BNum(rs("RefHon").Value) * BNum(_tmpArr(8)) / 2))
                                                     Else
@@ -556,7 +556,7 @@ Namespace RALLAVIK.Helfo
                                                 Else
 
 
-                                                    If rs("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                                    If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                         _tmpArr(6) = Math.Round(CDec(BNum(rs("RefHon").Value) * BNum(_tmpArr(8)) / 2))
 
                                                     Else
@@ -572,7 +572,7 @@ Namespace RALLAVIK.Helfo
                                             ' Without direct settlement, Ref50 halves RefHon times
                                             ' count. A fee below RefHon is replaced by FKHon1 and
                                             ' no refund is set.
-                                            If rs("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                            If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
                                                 _tmpArr(6) = Math.Round(CDec(BNum(rs("RefHon").Value) * BNum(_tmpArr(8)) / 2))
                                             ElseIf CDbl(_tmpArr(5)) < BNum(rs("RefHon").Value) Then
                                                 _tmpArr(5) = BNum(rs("FKHon1").Value)
@@ -609,7 +609,7 @@ Namespace RALLAVIK.Helfo
                                     _tmpArr(6) = BNum(_tmpArr(5))
                                     _tmpArr(7) = 0
                                 Else
-                                    If rs("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                                    If rs("Refusjon").Value = OpusNRefusion.Ref50 Then
                                         ' At Ref50 both values are rounded before subtracting. For
                                         ' example, fee 400.40 and refund 187.5 give 400 - 188 =
                                         ' 212. Decimal Math.Round rounds halves to even.
@@ -639,7 +639,7 @@ Namespace RALLAVIK.Helfo
                                                 _tmpArr(5) = 0
                                                 If DirekteOppgjør Then
                                                     _tmpArr(6) = BNum(rs("FKHon2").Value) / 100 * 80
-                                                    If RefType14 = RallavikNRefType14.PerioB Then
+                                                    If RefType14 = OpusNRefType14.PerioB Then
                                                         _tmpArr(7) = 0
                                                     Else
                                                         _tmpArr(7) = BNum(rs("FKHon2").Value) / 100 * 20
@@ -648,7 +648,7 @@ Namespace RALLAVIK.Helfo
 
                                                 Else
                                                     _tmpArr(6) = BNum(rs("FKHon2").Value) / 100 * 80
-                                                    If RefType14 = RallavikNRefType14.PerioB Then
+                                                    If RefType14 = OpusNRefType14.PerioB Then
                                                         _tmpArr(7) = 0
                                                     Else
                                                         _tmpArr(7) = BNum(rs("FKHon2").Value) / 100 * 20
@@ -659,7 +659,7 @@ Namespace RALLAVIK.Helfo
                                             Else
                                                 _tmpArr(5) = 0
                                                 _tmpArr(6) = BNum(rs("FKHon2").Value) / 100 * 80
-                                                If RefType14 = RallavikNRefType14.PerioB Then
+                                                If RefType14 = OpusNRefType14.PerioB Then
                                                     _tmpArr(7) = 0
                                                 Else
                                                     _tmpArr(7) = BNum(rs("FKHon2").Value) / 100 * 20
@@ -670,7 +670,7 @@ Namespace RALLAVIK.Helfo
                                         Else
                                             _tmpArr(5) = 0
                                             _tmpArr(6) = BNum(rs("FKHon2").Value) / 100 * 80
-                                            If RefType14 = RallavikNRefType14.PerioB Then
+                                            If RefType14 = OpusNRefType14.PerioB Then
                                                 _tmpArr(7) = 0
                                             Else
                                                 _tmpArr(7) = BNum(rs("FKHon2").Value) / 100 * 20
@@ -683,7 +683,7 @@ Namespace RALLAVIK.Helfo
                                         If IsFrikortRef14(RefType14, "") Then
                                             If Frikort = True Then
                                                 _tmpArr(6) = BNum(rs("FKHon2").Value) / 100 * 80
-                                                If RefType14 = RallavikNRefType14.PerioB Then
+                                                If RefType14 = OpusNRefType14.PerioB Then
                                                     _tmpArr(7) = 0
                                                 Else
                                                     _tmpArr(7) = BNum(rs("FKHon2").Value) / 100 * 20
@@ -700,7 +700,7 @@ Namespace RALLAVIK.Helfo
                                             ' from FKHon1.
                                             If DirekteOppgjør Then
                                                 'Frikort ekle...
-                                                If RefType14 = RallavikNRefType14.TUF OrElse RefType14 = RallavikNRefType14.TUFKjort Then
+                                                If RefType14 = OpusNRefType14.TUF OrElse RefType14 = OpusNRefType14.TUFKjort Then
                                                     _tmpArr(6) = 0
                                                     _tmpArr(5) = BNum(rs("FKHon").Value)
                                                 Else
@@ -711,7 +711,7 @@ Namespace RALLAVIK.Helfo
 
                                             Else
 
-                                                If RefType14 = RallavikNRefType14.TUF OrElse RefType14 = RallavikNRefType14.TUFKjort Then
+                                                If RefType14 = OpusNRefType14.TUF OrElse RefType14 = OpusNRefType14.TUFKjort Then
                                                     _tmpArr(6) = 0
                                                     _tmpArr(5) = BNum(rs("FKHon1").Value)
                                                 Else
@@ -732,7 +732,7 @@ Namespace RALLAVIK.Helfo
 
                             Select Case RefType14
 
-                                Case RallavikNRefType14.SAMK
+                                Case OpusNRefType14.SAMK
                                     'Samkjøring...
                                     Select Case _tmpArr(4)
                                         ' Samkjøring rates 705, 706 and 707 carry no patient
@@ -746,7 +746,7 @@ Namespace RALLAVIK.Helfo
 
                                 ' For PerioA and PerioB only rates 423 and 504 keep a patient
                                 ' share.
-                                Case RallavikNRefType14.PerioB, RallavikNRefType14.PerioA
+                                Case OpusNRefType14.PerioB, OpusNRefType14.PerioA
                                     Select Case _tmpArr(4)
                                         Case "423", "504"
                                         Case Else
@@ -821,12 +821,12 @@ Namespace RALLAVIK.Helfo
                         If Not IsRefTakst14(RefType14) Then
                             iSumFK2 = 0
                         End If
-                        If RefType14 = RallavikNRefType14.PerioB Then
+                        If RefType14 = OpusNRefType14.PerioB Then
                             iSumFK2 = 0
                         Else
                             Select Case RefType14
 
-                                Case 19 To 22, RallavikNRefType14.RøntgenLege
+                                Case 19 To 22, OpusNRefType14.RøntgenLege
                                     iSumFK2 = 0
                                 Case Else
                             End Select
@@ -834,7 +834,7 @@ Namespace RALLAVIK.Helfo
 
                         ' Bitt at 100 percent has no patient share, and the summed fees are added
                         ' to the refund total instead.
-                        If RefType14 = RallavikNRefType14.BittF And RefusjonOrto = 100 Then
+                        If RefType14 = OpusNRefType14.BittF And RefusjonOrto = 100 Then
                             iSumFK2 = 0
                             SumForRefusjonAllePasienter = SumForRefusjonAllePasienter + iSumRef
                         End If
@@ -861,7 +861,7 @@ Namespace RALLAVIK.Helfo
 
                             Select Case InsuranceSystem
 
-                                Case RallavikNInsuranceSystem.IS2014
+                                Case OpusNInsuranceSystem.IS2014
 
                                     Tannliste = Region(0)
                                     For i = 0 To Tannliste.Count - 1
@@ -886,7 +886,7 @@ Namespace RALLAVIK.Helfo
                         For i = 0 To Tannoversikt.Count - 1
                             Select Case InsuranceSystem
 
-                                Case RallavikNInsuranceSystem.IS2014
+                                Case OpusNInsuranceSystem.IS2014
 
                                     Dim sTmp2() As String = CType(Tannoversikt(i), String())
 

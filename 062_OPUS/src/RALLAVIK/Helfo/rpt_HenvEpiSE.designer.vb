@@ -1,4 +1,4 @@
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class rpt_HenvEpiSE
     Inherits DataDynamics.ActiveReports.ActiveReport

@@ -1,12 +1,12 @@
 Imports System.Data.SqlClient
-Imports RALLAVIK.BusinessLogic.Extensions
-Imports RALLAVIK.BusinessLogic.Facade
-Imports RALLAVIK.BusinessLogic.DA
-Imports RALLAVIK.BusinessLogic.Entities
-Imports RALLAVIK.Global
+Imports OPUS.BusinessLogic.Extensions
+Imports OPUS.BusinessLogic.Facade
+Imports OPUS.BusinessLogic.DA
+Imports OPUS.BusinessLogic.Entities
+Imports OPUS.Global
 
 
-Namespace RALLAVIK.Helfo
+Namespace OPUS.Helfo
 ''' <summary>
 ''' Printable referral or referral response built from one MessageCentral row. The header fields are
 ''' filled from the parsed message and address lookups, and the clinical sections are bound as rows
@@ -279,9 +279,9 @@ Public Class rpt_HenvEpiSE
 
 
     If remittance IsNot Nothing Then
-      patDs = RallavikGlobal.Instance().MainWebService.GetPatientDynamicByID(Data.Main.PatientDataSelection.PatientNo, remittance.Customer_ID)
+      patDs = OpusGlobal.Instance().MainWebService.GetPatientDynamicByID(Data.Main.PatientDataSelection.PatientNo, remittance.Customer_ID)
     ElseIf remittanceResponse IsNot Nothing Then
-      patDs = RallavikGlobal.Instance().MainWebService.GetPatientDynamicByID(Data.Main.PatientDataSelection.PatientNo, remittanceResponse.Customer_ID)
+      patDs = OpusGlobal.Instance().MainWebService.GetPatientDynamicByID(Data.Main.PatientDataSelection.PatientNo, remittanceResponse.Customer_ID)
     End If
 
     If patDs IsNot Nothing AndAlso patDs.Tables.Count > 0 Then

@@ -52,6 +52,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 		INCOMEREQUEST,
 		PPT_PDF,
 		PERSONER,
-		TJENESTEOVERSIKT
+		TJENESTEOVERSIKT,
+		// A message that is carried as it was serialized elsewhere (062's SykemeldingHandler, 023).
+		Proprietary
 	}
 }

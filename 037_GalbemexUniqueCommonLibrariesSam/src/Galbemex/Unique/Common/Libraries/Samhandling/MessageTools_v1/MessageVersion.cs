@@ -16,6 +16,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 		v15,
 		v16,
 		v17,
-		v20
+		v20,
+		// Version 2.1, as 062's SykemeldingHandler reports it.
+		TwoPointOne
 	}
 }
