@@ -32,7 +32,7 @@ namespace Rallavik.Online.OnlineBooking.Model
         [DataMember(Order = 7)] public int Order { get; set; }
         [DataMember(Order = 8)] public int MaxConcurrentWebBookingsPerResource { get; set; } = 1;
         [DataMember(Order = 9)] public int MaxConcurrentWebBookingsPerTimePeriod { get; set; } = 1;
-        [DataMember(Order = 10)] public bool Active { get; set; } = true;
+        [DataMember(Order = 10)] public bool? Active { get; set; } = true;
 
         /// <summary>First and last name.</summary>
         public string Name => $"{FirstName} {LastName}".Trim();

@@ -8,7 +8,7 @@ namespace Rallavik.Online.OnlineBooking.Model
     /// on-premise database; the unit that is synchronized to Rallavik Online and booked.
     /// </summary>
     [DataContract]
-    public class TimeSlot
+    public class TimeSlot : ICloneable<TimeSlot>, IEquatable<TimeSlot>
     {
         public TimeSlot()
         {
@@ -57,6 +57,22 @@ namespace Rallavik.Online.OnlineBooking.Model
         public Treatment Treatment { get; set; }
 
         public TimeSpan Duration => End - Start;
+
+        public TimeSlot Clone() => (TimeSlot)MemberwiseClone();
+
+        /// <summary>
+        /// Two slots are the same free time when they cover the same period for the same clinic,
+        /// clinician, treatment and resource of the same database.
+        /// </summary>
+        public bool Equals(TimeSlot other) =>
+            other != null && Start == other.Start && End == other.End && ClinicID == other.ClinicID && ClinicianID == other.ClinicianID
+            && TreatmentID == other.TreatmentID && ResourceId == other.ResourceId && RallavikDatabaseID == other.RallavikDatabaseID
+            && AllowAllReschedule == other.AllowAllReschedule;
+
+        public override bool Equals(object obj) => Equals(obj as TimeSlot);
+
+        public override int GetHashCode() =>
+            Start.GetHashCode() ^ (End.GetHashCode() * 7) ^ (ClinicID * 31) ^ (ClinicianID * 131) ^ (TreatmentID * 1031) ^ (ResourceId * 8191) ^ RallavikDatabaseID.GetHashCode();
 
         public override string ToString() =>
             $"Start: [{Start}] End: [{End}] Clinic: [{ClinicID}] Clinician: [{ClinicianID}] Treatment: [{TreatmentID}] Resource: [{ResourceId}] DBID: [{RallavikDatabaseID}]";
