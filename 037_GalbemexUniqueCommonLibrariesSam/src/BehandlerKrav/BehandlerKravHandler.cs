@@ -182,6 +182,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             PushTarget(enkeltregning);
         }
 
+        /// <summary>
+        /// The form 2017 claim writers' call: a bill with its paid-share element in one step (paid,
+        /// then correction, as they pass them).
+        /// </summary>
+        public void AddEnkeltregningTarget17(string guid, bool? kreditering, string regningNr, DateTime? datoTid, string merknad, bool erBetalt, bool korrigering)
+        {
+            AddEnkeltregningTarget(guid, kreditering, regningNr, datoTid, merknad);
+            AddBetaltEgenandel(korrigering, erBetalt);
+        }
+
         public void GetEnkeltregning(out string guid, out bool? kreditering, out string regningNr, out DateTime? datoTid, out string merknad)
         {
             var enkeltregning = CurrentEnkeltregning();
