@@ -12,6 +12,7 @@ using System.Data.SqlClient;
 using OPUS.DataAccess.Dental.TandenV8;
 using OPUS.Data;
 using OPUS.Main;
+using OPUS.Main.SystemEvent;
 using OPUS.Server.Facade;
 using OPUS.Data.Main;
 

@@ -34,10 +34,6 @@ namespace OPUS.WebService
 	/// </summary>
 	public partial class DentalWebService: BaseServer
 	{
-		/// <summary>
-		/// Read for the active user and active business.
-		/// </summary>
-		OPUS.Global.OpusGlobal _opusGlb = OPUS.Global.OpusGlobal.Instance();
 
 		#region TANDEN
 
