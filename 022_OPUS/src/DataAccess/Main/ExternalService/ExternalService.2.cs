@@ -4,6 +4,7 @@ using System.Collections;
 using System.Windows.Forms;
 using System.Drawing;
 using System.Data;
+using OPUS.DataAccess.Main.LANVIVIO;
 
 
 namespace OPUS.DataAccess.Main.ExternalService

@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using OPUS.DataAccess.Main.LANVIVIO;
 using System.Windows.Forms;
 using System.Collections;
 using System.Collections.Generic;

@@ -1,0 +1,76 @@
+// Stand-in for the LANVIVIO (Praktikertjänst) risk-analysis web service client, whose generated
+// proxy is not in the first commit: the types and members the program uses. The service itself
+// is outside; every call ends with the service-unavailable error the callers already pass on.
+using System;
+using System.Net;
+
+namespace OPUS.DataAccess.Main.LANVIVIO
+{
+    public class LANVIVIOService
+    {
+        public LANVIVIOService(string url)
+        {
+            Url = url;
+        }
+
+        public string Url { get; set; }
+
+        public string Login(string applicationKey, string password, string respEmployee, string respBusiness, string respCostcenter, bool testMode)
+        {
+            throw Unavailable();
+        }
+
+        public URL SendDataForDeflection(string session, Patient patient, DeflectionData deflectionData)
+        {
+            throw Unavailable();
+        }
+
+        public URL SendDataForRiskAnalyse(string session, Patient patient, RiscData riscData)
+        {
+            throw Unavailable();
+        }
+
+        public URL SendDataForPatientReport(string session, Patient[] patients)
+        {
+            throw Unavailable();
+        }
+
+        public ResponseMessage GetResponseMessage(string session)
+        {
+            throw Unavailable();
+        }
+
+        private WebException Unavailable()
+        {
+            return new WebException("The LANVIVIO service at '" + Url + "' is not available.", WebExceptionStatus.ConnectFailure);
+        }
+    }
+
+    public class Patient
+    {
+        public DateTime? RegDeceased { get; set; }
+        public DateTime? RegMoved { get; set; }
+        public DateTime? RegQuitted { get; set; }
+    }
+
+    public class DeflectionData
+    {
+    }
+
+    public class RiscData
+    {
+    }
+
+    /// <summary>The browser page the service answers with.</summary>
+    public class URL
+    {
+        public string URL1 { get; set; }
+        public string Caption { get; set; }
+        public int Width { get; set; }
+        public int Height { get; set; }
+    }
+
+    public class ResponseMessage
+    {
+    }
+}

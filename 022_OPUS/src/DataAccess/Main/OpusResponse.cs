@@ -1,0 +1,9 @@
+// Written from its callers (ExternalServiceFetcher, OpecExternalService): the Opec service's
+// answer to a sent file.
+namespace OPUS.DataAccess.Main
+{
+    public class OpusResponse
+    {
+        public string info;
+    }
+}

@@ -1,0 +1,141 @@
+using System;
+using System.Data;
+using System.Xml.Linq;
+using OPUS.BusinessLogic.Coordinators;
+using OPUS.BusinessLogic.Interfaces;
+using OPUS.BusinessLogic.Validation;
+using OPUS.Crypto;
+using OPUS.General.Xml;
+using Xunit;
+
+namespace OPUS.Core.Tests
+{
+    public class BlowfishTests
+    {
+        [Fact]
+        public void EncryptedTextDecryptsToTheOriginalUnderTheSameKey()
+        {
+            string secret = "Tannlege 42 – åäö";
+            string encrypted = Blowfish.Encrypt("BLOWFISH_KEY", secret);
+
+            Assert.NotEqual(secret, encrypted);
+            Assert.Equal(secret, Blowfish.Decrypt("BLOWFISH_KEY", encrypted));
+            Assert.NotEqual(secret, Blowfish.Decrypt("OTHER_KEY", encrypted));
+        }
+    }
+
+    public class MessageBrokerTests
+    {
+        private class Listener : ISubscriber
+        {
+            public object Sender;
+            public EventArgs Received;
+
+            public void OnMessagePosted(object sender, EventArgs e)
+            {
+                Sender = sender;
+                Received = e;
+            }
+        }
+
+        [Fact]
+        public void PostedMessageReachesTheSubscriberUntilItUnsubscribes()
+        {
+            var listener = new Listener();
+            var message = new EventArgs();
+            MessageBroker.Instance().AddSubscriber(listener);
+            try
+            {
+                MessageBroker.Instance().PostMessage(this, message, MessageQueues.GLOBAL);
+                Assert.Same(this, listener.Sender);
+                Assert.Same(message, listener.Received);
+            }
+            finally
+            {
+                MessageBroker.Instance().RemoveSubscriber(listener);
+            }
+
+            MessageBroker.Instance().PostMessage(this, new EventArgs());
+            Assert.Same(message, listener.Received);
+        }
+    }
+
+    public class MunterXmlGeneratorTests
+    {
+        private static DataSet InvoiceData(int patientCounty)
+        {
+            var ds = new DataSet();
+            var list = ds.Tables.Add("FakturaLista");
+            list.Columns.Add("CountyActorId", typeof(int));
+            list.Columns.Add("MunterClinicId", typeof(string));
+            list.Columns.Add("CountyCareModel", typeof(string));
+            list.Rows.Add(7, "CLINIC-9", "2, vuxen");
+
+            var rows = ds.Tables.Add("faktura");
+            foreach (var c in new[] { "No", "CountyActorId", "Tann", "Jaw", "Hon", "TidsDebTid" })
+                rows.Columns.Add(c, typeof(int));
+            foreach (var c in new[] { "PreliminaryAssessmentNr", "EmployeePersonalNo", "PatAvg", "CareModel", "DisplayedPersonalNo", "TakstID", "DiagnosisCode", "Motivation" })
+                rows.Columns.Add(c, typeof(string));
+            rows.Columns.Add("FinalInvoice", typeof(bool));
+            rows.Columns.Add("BehDato", typeof(DateTime));
+            rows.Columns.Add("Dato", typeof(DateTime));
+
+            var day = new DateTime(2024, 3, 5);
+            foreach (var code in new[] { "301", "301" })
+            {
+                var r = rows.NewRow();
+                r["No"] = 1001; r["CountyActorId"] = patientCounty; r["Tann"] = 16; r["Jaw"] = 0; r["Hon"] = 450; r["TidsDebTid"] = 0;
+                r["PreliminaryAssessmentNr"] = DBNull.Value; r["EmployeePersonalNo"] = "SE2321000016-1234"; r["PatAvg"] = "200";
+                r["CareModel"] = DBNull.Value; r["DisplayedPersonalNo"] = "19121212-1212"; r["TakstID"] = code;
+                r["DiagnosisCode"] = "K02"; r["Motivation"] = DBNull.Value; r["FinalInvoice"] = true; r["BehDato"] = day; r["Dato"] = day;
+                rows.Rows.Add(r);
+            }
+            return ds;
+        }
+
+        [Fact]
+        public void InvoiceRowsBecomeOneInvoiceWithMergedTreatments()
+        {
+            var generator = new MunterXmlGenerator(InvoiceData(7));
+            XElement file = XElement.Parse(generator.GenerateXml());
+
+            Assert.False(generator.XmlGenerationFailed());
+            XElement invoice = Assert.Single(file.Element("Invoices").Elements());
+            Assert.Equal("1001", (string)invoice.Element("CustomInvoiceNumber"));
+            Assert.Equal("TVI", (string)invoice.Attribute("InvoiceType"));
+            Assert.Equal("2", (string)invoice.Element("CareLevel"));
+            Assert.Equal("191212121212", (string)invoice.Element("Patient").Element("SocialSecurityNumber"));
+            XElement treatment = Assert.Single(invoice.Element("Treatments").Elements());
+            Assert.Equal("2", (string)treatment.Element("Quantity"));
+        }
+
+        [Fact]
+        public void PatientOfAnotherCountyStopsTheExportWithItsMessage()
+        {
+            var generator = new MunterXmlGenerator(InvoiceData(8));
+
+            Assert.Equal("", generator.GenerateXml());
+            Assert.True(generator.XmlGenerationFailed());
+            Assert.Contains("InvoiceExportError_MismatchingCountyForPatient", generator.ErrorMessage());
+        }
+    }
+
+    public class KelaValidationTests
+    {
+        private static KelaInvoicedRow Row(int id, string code)
+        {
+            var day = new DateTime(2020, 6, 1);
+            return new KelaInvoicedRow(id, code, day, null, null, code, 30.0, 80.0, day, false, 0);
+        }
+
+        [Fact]
+        public void EB1CAWithoutItsExaminationIsRejected()
+        {
+            var alone = new KelaInvoicedRowCollection { Row(1, "EB1CA") };
+            alone.ValidateRows();
+
+            Assert.True(alone[0].ValidationResult.HasError);
+            Assert.Contains("EB1CAInvalidTreatmentCombination", alone[0].ValidationResult.ErrorMessages);
+        }
+    }
+}
