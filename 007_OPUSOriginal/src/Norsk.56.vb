@@ -161,6 +161,7 @@ Partial Public Module Norsk
 
 
     Public Enum OpusNInsuranceSystem As Integer
+        NoDefined = 0
         ''' <summary>
         ''' The format is year times 100 plus 1. The loop in HelfoStartOppgjorRegning and the year
         ''' parsing in GetStartTimeFromBooking both depend on it.
