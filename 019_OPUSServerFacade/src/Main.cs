@@ -6,6 +6,7 @@ using OPUS.Main;
 using OPUS.BusinessLogic;
 using System.Data.SqlClient;
 using OPUS.General;
+using static OPUS.General.OpusDelegates;
 using OPUS.DataAccess.Main;
 using System.Windows.Forms;
 using System.Xml.Linq;

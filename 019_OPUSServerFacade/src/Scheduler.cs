@@ -4,6 +4,8 @@ using System.Collections;
 
 using OPUS.Data;
 using OPUS.Data.Scheduler;
+using OPUS.BusinessLogic.Enums;
+using OPUS.Main;
 using OPUS.Data.Main;
 using OPUS.DataAccess.General;
 using OPUS.DataAccess.Scheduler;

@@ -20,9 +20,6 @@ using OPUS.Main;
 using OPUS.Server;
 using OPUS.Server.Facade;
 
-using File = OPUS.Data.Main.File;
-using OpusMD = OPUS.Data.Main.Dental;
-using OpusTunnelMD = OPUS.Data.Dental.Tandskoterska;
 
 
 namespace OPUS.WebService

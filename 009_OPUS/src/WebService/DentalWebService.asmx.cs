@@ -12,12 +12,9 @@ using OpusGlobal = OPUS.Global.OpusGlobal;
 using Main = OPUS.Main;
 using OBL = OPUS.BusinessLogic;
 using OServer = OPUS.Server.Facade;
-using Calendar = OPUS.Calendar;
 
 using DAL = OPUS.DataAccess;
 
-using MTab = OPUS.Main.Table;
-using MCol = OPUS.Main.Column;
 
 using OData = OPUS.Data;
 

@@ -7,6 +7,7 @@ using System.Web.Services.Protocols;
 using System.Xml.Serialization;
 using System.Data;
 using OPUS.Data.Scheduler;
+using OPUS.BusinessLogic.Enums;
 using OPUS.Server.Facade;
 using System.Collections.Generic;
 
@@ -575,7 +576,7 @@ namespace OPUS.WebService {
         /// <param name="Employee_ID"></param>
         /// <param name="Resources"></param>
         [WebMethod(EnableSession = true)]
-        public DataSet GetBookingDynamic(BookingDataSelection DS, DateTime getFromDate, DateTime getToDate, string employeeID, string resources, OPUS.Data.Scheduler.eBookingSearchCriteria searchCriteria) {
+        public DataSet GetBookingDynamic(BookingDataSelection DS, DateTime getFromDate, DateTime getToDate, string employeeID, string resources, OPUS.Main.eBookingSearchCriteria searchCriteria) {
             Scheduler ws = new Scheduler();
             ws.LoginInfo = LoginInfo;
             // The last argument is set from the application type: true only when this application
@@ -596,7 +597,7 @@ namespace OPUS.WebService {
         /// <param name="GetToDate"></param>
         /// <param name="Resources"></param>
         [WebMethod(EnableSession = true)]
-        public DataSet GetBookingDynamicCallcenter(BookingDataSelection DS, DateTime getFromDate, DateTime getToDate, string resources, OPUS.Data.Scheduler.eBookingSearchCriteria searchCriteria) {
+        public DataSet GetBookingDynamicCallcenter(BookingDataSelection DS, DateTime getFromDate, DateTime getToDate, string resources, OPUS.Main.eBookingSearchCriteria searchCriteria) {
             Scheduler ws = new Scheduler();
             ws.LoginInfo = LoginInfo;
             // Same application-type switch as GetBookingDynamic. The call center flag comes from
@@ -805,7 +806,7 @@ namespace OPUS.WebService {
         /// <param name="bookingmodelListSelection"></param>
         /// <param name="actors"></param>
         [WebMethod(EnableSession = true)]
-        public DataSet GetBookingmodelLists(OPUS.Data.Main.BookingmodelListSelection bookingmodelListSelection, List<int> actors) {
+        public DataSet GetBookingmodelLists(OPUS.Data.Scheduler.BookingmodelListSelection bookingmodelListSelection, List<int> actors) {
             Scheduler ws = new Scheduler();
             ws.LoginInfo = LoginInfo;
             return ws.GetBookingmodelLists(bookingmodelListSelection, actors);
@@ -1268,7 +1269,7 @@ namespace OPUS.WebService {
         /// <param name="preblockListSelection"></param>
         /// <param name="actors"></param>
         [WebMethod(EnableSession = true)]
-        public DataSet GetPreblockmodelLists(OPUS.Data.Main.PreblockmodelListSelection preblockListSelection, List<int> actors) {
+        public DataSet GetPreblockmodelLists(OPUS.Data.Scheduler.PreblockmodelListSelection preblockListSelection, List<int> actors) {
             // Object initializer form. LoginInfo is assigned before the call.
             return (new Scheduler() { LoginInfo = LoginInfo }).GetPreblockmodelLists(preblockListSelection, actors);
         }
