@@ -10,6 +10,13 @@ namespace Rallavik.Online.OnlineBooking.Enums
         HelseNorge,
         Optin,
         Evtafen,
-        Settlement
+        Settlement,
+        /// <summary>
+        /// Permissions stored by name in BusinessAPIPermission.Permission that the service checks.
+        /// </summary>
+        InvoicesGet,
+        InvoicesGetUnexported,
+        NTHF_Registration,
+        RegisterSettlements
     }
 }

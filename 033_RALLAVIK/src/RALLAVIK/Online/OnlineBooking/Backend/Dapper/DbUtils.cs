@@ -14,7 +14,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper
             return queryContext.ExecuteScalar<bool>("SELECT CAST(COUNT(1) AS BIT) FROM Employee WHERE ActorID = @ClinicianId AND ActiveLicense = 1 AND Active = 1", new { ClinicianId = clinicianId });
         }
 
-        public static int? GetBELSAVELUserId(IDbContext queryContext)
+        public static int? GetBELSAVELUserId(this IDbContext queryContext)
         {
             // Returns null when no user has IsOnlineBooking set.
             return queryContext.ExecuteScalar<int?>("SELECT TOP(1) UserID FROM [User] WHERE IsOnlineBooking = 1");

@@ -4,6 +4,7 @@ using BELSAVEL.DesktopApplication;
 using Rallavik.Online.OnlineBooking.Backend.Business;
 using Rallavik.Online.OnlineBooking.Backend.Dapper;
 using Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories;
+using Rallavik.Online.OnlineBooking.Backend.Dapper.Features;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Model.AppointmentBookings;
 
@@ -25,7 +26,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
 			using (DbContext context = new DbContext(conn))
 			{
 				IAppointmentBookRepository availTimeRepo = RepositoryFactory.CreateAppointmentBookRepository(context);
-				AppointmentBookingData appointmentData = availTimeRepo.GetAppointmentBookingData(criteria);
+				AppointmentBook appointmentData = availTimeRepo.GetAppointmentBookingData(criteria);
 				// The repository gathers the raw booking data for the criteria, and
 				// GetUsableTimeBatches reduces it to the batches returned to callers.
 				return appointmentData.GetUsableTimeBatches();

@@ -56,12 +56,12 @@ WHERE b.[Start] > @From
             // included.
             switch (criteria.IncludedStatuses)
             {
-                case TreatmentStatusFilter.Its_Registered:
+                case TreatmentStatusFilter.Planned:
                     // Both conditions need a joined journal row, so bookings without one are
                     // excluded here.
                     query.AppendLine(" AND (j.Status ='P' AND j.Skjult = 0)");
                     break;
-                case TreatmentStatusFilter.Its_Completed:
+                case TreatmentStatusFilter.Completed:
                     query.AppendLine(" AND (j.Status ='P' AND j.Skjult = 1)");
                     break;
             }
