@@ -341,7 +341,7 @@ namespace OPUS.Global
         {
             if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2ab_1)
             {
-                int processedCount = opusGlobal.DentalWebService.ProcessClaimResponses_V2(
+                opusGlobal.DentalWebService.ProcessClaimResponses_V2(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
                         requestID);
@@ -358,7 +358,7 @@ namespace OPUS.Global
             }
             else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2ab_2)
             {
-                int processedCount = opusGlobal.DentalWebService.ProcessClaimResponses_V3(
+                opusGlobal.DentalWebService.ProcessClaimResponses_V3(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
                         requestID);
@@ -373,7 +373,7 @@ namespace OPUS.Global
             }
             else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_1)
             {
-                int processedCount = opusGlobal.DentalWebService.ProcessClaimResponses_V4(
+                opusGlobal.DentalWebService.ProcessClaimResponses_V4(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
                         requestID);
@@ -388,7 +388,7 @@ namespace OPUS.Global
             }
             else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_2)
             {
-                int processedCount = opusGlobal.DentalWebService.ProcessClaimResponses_V5(
+                opusGlobal.DentalWebService.ProcessClaimResponses_V5(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
                         requestID);
@@ -403,7 +403,7 @@ namespace OPUS.Global
             }
             else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_3)
             {
-                int processedCount = opusGlobal.DentalWebService.ProcessClaimResponses_V6(
+                opusGlobal.DentalWebService.ProcessClaimResponses_V6(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
                         requestID);
@@ -421,7 +421,7 @@ namespace OPUS.Global
             }
             else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_5)
             {
-                int processedCount = opusGlobal.DentalWebService.ProcessClaimResponses_V7(
+                opusGlobal.DentalWebService.ProcessClaimResponses_V7(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
                         requestID);
@@ -437,7 +437,7 @@ namespace OPUS.Global
             }
             else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_8)
             {
-                int processedCount = opusGlobal.DentalWebService.ProcessClaimResponses_V8(
+                opusGlobal.DentalWebService.ProcessClaimResponses_V8(
                         opusGlobal.ActiveBusiness.ActorID,
                         opusGlobal.ActiveBusiness.ClinicNo,
                         requestID);

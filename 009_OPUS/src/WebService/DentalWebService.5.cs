@@ -719,7 +719,7 @@ namespace OPUS.WebService
             int SioActorId = 0;
             // Only a patient customer supplies a county setting. Any other actor type keeps the
             // defaults above.
-            if (_opusGlb.ActiveCustomer.ActorType == eActorType.Patient)
+            if (_opusGlb.ActiveCustomer.ActorType == ActorType.Patient)
             {
                 // The county's stored export type is cast straight to the enum. A value outside
                 // the defined members still passes through as an undefined enum value.
