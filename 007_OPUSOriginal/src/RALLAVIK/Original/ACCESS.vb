@@ -4,7 +4,7 @@ Option Explicit On
 
 Imports OPUS.Original
 Imports ADODB
-Imports RALLAVIK.UI.General.UserMessage
+Imports OPUS.UI.General.UserMessage
 
 Namespace Global.OPUS.Original
 Public Module ACCESS ''''''' Module for Database functions.

@@ -4,12 +4,12 @@ Imports ADODB
 Imports DataDynamics.ActiveReports.Export.Pdf
 Imports Microsoft.VisualBasic.Compatibility
 Imports RALLAVIK.KasseImportering
-Imports RALLAVIK.UI.General
-Imports RALLAVIK.UI.Main
+Imports OPUS.UI.General
+Imports OPUS.UI.Main
 Imports RALLAVIK.BusinessLogicLayer
-Imports RALLAVIK.GalbemexLink
-Imports RALLAVIK.Original.Components
-Imports RALLAVIK.Kassa
+Imports OPUS.GalbemexLink
+Imports OPUS.Original.Components
+Imports OPUS.Kassa
 Imports Rallavik.ERecept
 
 Namespace Global.OPUS.Original
@@ -159,10 +159,10 @@ Namespace Global.OPUS.Original
                         regtype = datTmp.Fields("Regningtype").Value
                         ' These four types share one rule. If the patient has a free-card date,
                         ' the line goes to column 1 instead of its own column.
-                        If regtype = RallavikNRefType15.PerioA _
-                            OrElse regtype = RallavikNRefType15.PerioB _
-                            OrElse regtype = RallavikNRefType15.SAMK _
-                            OrElse regtype = RallavikNRefType15.BittF Then
+                        If regtype = OpusNRefType15.PerioA _
+                            OrElse regtype = OpusNRefType15.PerioB _
+                            OrElse regtype = OpusNRefType15.SAMK _
+                            OrElse regtype = OpusNRefType15.BittF Then
                             ' Example: a PerioA line with Hon 500 and a PasFrikortDato adds 500 to
                             ' lblAmount1 and nothing to lblAmount7.
                             If BStr(datTmp.Fields("PasFrikortDato").Value) <> "" Then
@@ -175,7 +175,7 @@ Namespace Global.OPUS.Original
                                 ' Reads the same field as regtype, so the branches below follow
                                 ' the same value.
                                 medbetalingHelp1 = datTmp.Fields("Regningtype").Value
-                                If medbetalingHelp1 = RallavikNRefType15.PerioA Then
+                                If medbetalingHelp1 = OpusNRefType15.PerioA Then
                                     medbetalingA = medbetalingA + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                     If AttachmentCount Then
                                         ' Each LonganPriceN feeds lblCorrN and is reduced only
@@ -183,17 +183,17 @@ Namespace Global.OPUS.Original
                                         ' PerioA, 8 PerioB, 10 BittF.
                                         LonganPrice7 = LonganPrice7 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                     End If
-                                ElseIf medbetalingHelp1 = RallavikNRefType15.PerioB Then
+                                ElseIf medbetalingHelp1 = OpusNRefType15.PerioB Then
                                     medbetalingB = medbetalingB + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                     If AttachmentCount Then
                                         LonganPrice8 = LonganPrice8 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                     End If
-                                ElseIf medbetalingHelp1 = RallavikNRefType15.SAMK Then
+                                ElseIf medbetalingHelp1 = OpusNRefType15.SAMK Then
                                     medbetalingC = medbetalingC + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                     If AttachmentCount Then
                                         LonganPrice6 = LonganPrice6 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                     End If
-                                ElseIf medbetalingHelp1 = RallavikNRefType15.BittF Then
+                                ElseIf medbetalingHelp1 = OpusNRefType15.BittF Then
                                     xBittF = xBittF + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                     If AttachmentCount Then
                                         LonganPrice10 = LonganPrice10 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
@@ -206,32 +206,32 @@ Namespace Global.OPUS.Original
                             ' TannskadeA, 21 TannskadeB, 22 MEvne, 23 Krigspensjon, 24
                             ' ErklYrkesskade, 25 RøntgenLege, 26 Tanntap. A type not listed
                             ' reaches no column but still counts in SumAmount.
-                            If regtype = RallavikNRefType15.sMT Then
+                            If regtype = OpusNRefType15.sMT Then
                                 xSmåMaskin = xSmåMaskin + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice2 = LonganPrice2 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.YrkesSkade Then
+                            ElseIf regtype = OpusNRefType15.YrkesSkade Then
                                 xYrkesygdom = xYrkesygdom + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice19 = LonganPrice19 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.Krigspensjon Then
+                            ElseIf regtype = OpusNRefType15.Krigspensjon Then
                                 xKrigspensjon = xKrigspensjon + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice23 = LonganPrice23 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.IB Then 'Industielskade
+                            ElseIf regtype = OpusNRefType15.IB Then 'Industielskade
                                 xIndustrieelSkade = xIndustrieelSkade + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice5 = LonganPrice5 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.Kreft Then 'Kreft
+                            ElseIf regtype = OpusNRefType15.Kreft Then 'Kreft
                                 xKreft = xKreft + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice4 = LonganPrice4 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.Bitt Then 'Bitt
+                            ElseIf regtype = OpusNRefType15.Bitt Then 'Bitt
                                 ' Bitt lines are split by RefusjonOrto: 3 goes to column 11, 5 to
                                 ' 12, 2 to 13, 4 to 14 and 1 to 15. Any other value reaches no
                                 ' column but is still counted in SumAmount.
@@ -262,64 +262,64 @@ Namespace Global.OPUS.Original
                                             LonganPrice15 = LonganPrice15 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                         End If
                                 End Select
-                            ElseIf regtype = RallavikNRefType15.TUF Then
+                            ElseIf regtype = OpusNRefType15.TUF Then
 
                                 xTransport = xTransport + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value) 'Transport/Oppholdsutgifter
                                 If AttachmentCount Then
                                     LonganPrice9 = LonganPrice9 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.LKGSpalte Then
+                            ElseIf regtype = OpusNRefType15.LKGSpalte Then
 
                                 xLkgSpalte = xLkgSpalte + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice3 = LonganPrice3 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.TannskadeB Then
+                            ElseIf regtype = OpusNRefType15.TannskadeB Then
                                 xTannskadeB = xTannskadeB + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice21 = LonganPrice21 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.Attrisjon Then
+                            ElseIf regtype = OpusNRefType15.Attrisjon Then
                                 xAttrisjon = xAttrisjon + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice16 = LonganPrice16 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.Hypo Then
+                            ElseIf regtype = OpusNRefType15.Hypo Then
                                 xHypoglossus = xHypoglossus + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice17 = LonganPrice17 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.Allergi Then
+                            ElseIf regtype = OpusNRefType15.Allergi Then
                                 xAllergi = xAllergi + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice18 = LonganPrice18 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.TannskadeA Then
+                            ElseIf regtype = OpusNRefType15.TannskadeA Then
                                 xTannskadeA = xTannskadeA + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice20 = LonganPrice20 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.MEvne Then
+                            ElseIf regtype = OpusNRefType15.MEvne Then
                                 xMEvne = xMEvne + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice22 = LonganPrice22 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.ErklYrkesskade Then
+                            ElseIf regtype = OpusNRefType15.ErklYrkesskade Then
                                 xErklYrkesSkade = xErklYrkesSkade + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice24 = LonganPrice24 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.RøntgenLege Then
+                            ElseIf regtype = OpusNRefType15.RøntgenLege Then
                                 xRøntgenLege = xRøntgenLege + DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice25 = LonganPrice25 - DataKonv.IkkeNullTall(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.RøntgenLege Then
+                            ElseIf regtype = OpusNRefType15.RøntgenLege Then
                                 xRøntgenLege = xRøntgenLege + BNum(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice25 = LonganPrice25 - BNum(datTmp.Fields("Hon").Value)
                                 End If
-                            ElseIf regtype = RallavikNRefType15.Tanntap Then
+                            ElseIf regtype = OpusNRefType15.Tanntap Then
                                 xTanntap = xTanntap + BNum(datTmp.Fields("Hon").Value)
                                 If AttachmentCount Then
                                     LonganPrice26 = LonganPrice26 - BNum(datTmp.Fields("Hon").Value)

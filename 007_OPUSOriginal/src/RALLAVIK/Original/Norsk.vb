@@ -5,11 +5,11 @@ Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports System.Drawing.Printing
 
-Imports RALLAVIK.UI.General.PrintUI
+Imports OPUS.UI.General.PrintUI
 Imports RALLAVIK.ERecept
 Imports RALLAVIK.BusinessLogic
 Imports System.Web
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports DataDynamics.ActiveReports
 
 Namespace Global.OPUS.Original

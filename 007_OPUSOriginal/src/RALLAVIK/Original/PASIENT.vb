@@ -12,7 +12,7 @@ Module PASIENT
 		Dim tmpKjønn As String
 
 		tmpKjønn = ""
-		Select Case RallavikLang
+		Select Case OpusLang
 			Case RallavikLangType.SE
 				' Swedish input is expected to be 4 characters; every other language expects 5.
 				If Len(PNr) = 4 Then
@@ -46,7 +46,7 @@ Module PASIENT
  Optional ByVal useHyphen As Boolean = True) As String
 		Dim tmp As String
 
-		Select Case RallavikLang
+		Select Case OpusLang
 			Case RallavikLangType.NO
 				tmp = Norsk.CreateNOFnr(DateOfBirth, ControlNumber)
 			Case RallavikLangType.SE

@@ -8,7 +8,6 @@ Namespace Global.OPUS.Original
 
     Partial Public Class ProjectResources
 
-        Private Shared resourceCulture As Global.System.Globalization.CultureInfo
 
         Public Shared ReadOnly Property str2876() As String
             Get

@@ -3,8 +3,8 @@ Option Explicit On
 
 Imports OPUS.Original
 Imports ADODB
-Imports RALLAVIK.UI.General
-Imports RALLAVIK.Original
+Imports OPUS.UI.General
+Imports OPUS.Original
 
 Namespace Global.OPUS.Original
 Module mod_Print
@@ -194,8 +194,8 @@ err_Renamed:
 	Private Function GetProviderText() As String
 		Dim ls As String
 
-		Dim c As RALLAVIK.[Global].RallavikGlobal
-		c = RALLAVIK.[Global].RallavikGlobal.Instance()
+		Dim c As RALLAVIK.[Global].OpusGlobal
+		c = RALLAVIK.[Global].OpusGlobal.Instance()
 		ls = c.ActiveEmployee.DisplayedTitleFirstNameLastName
 		ls = ls & vbNewLine & c.ActiveBusiness.CompanyName
 		ls = ls & vbNewLine & c.ActiveBusiness.Address1
