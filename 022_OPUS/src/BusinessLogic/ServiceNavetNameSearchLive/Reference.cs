@@ -5,6 +5,7 @@ namespace OPUS.BusinessLogic.ServiceNavetNameSearchLive {
     using System.Xml.Schema;
     using System.ServiceModel;
     using OPUS.BusinessLogic;
+    using WebServiceFaultTYPE = OPUS.BusinessLogic.ServiceNavetPersonPostLive.WebServiceFaultTYPE;
     
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]

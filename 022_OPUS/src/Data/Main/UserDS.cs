@@ -11,11 +11,17 @@ namespace OPUS.Data.Main
         {
             DataSetName = "UserDS";
             Tables.Add(new UserDataTable());
+            Tables.Add(new ExternalUserDataTable());
         }
 
         public UserDataTable User
         {
             get { return (UserDataTable)Tables["User"]; }
+        }
+
+        public ExternalUserDataTable ExternalUser
+        {
+            get { return (ExternalUserDataTable)Tables["ExternalUser"]; }
         }
 
         [Serializable]
@@ -244,6 +250,76 @@ namespace OPUS.Data.Main
             public void SetExpiryDateNull()
             {
                 this["ExpiryDate"] = DBNull.Value;
+            }
+        }
+
+        [Serializable]
+        public partial class ExternalUserDataTable : TypedTableBase<ExternalUserRow>
+        {
+            public ExternalUserDataTable()
+            {
+                TableName = "ExternalUser";
+                Columns.Add("ExternalUserID", typeof(int));
+                Columns.Add("Password", typeof(string));
+            }
+
+            public ExternalUserRow this[int index]
+            {
+                get { return (ExternalUserRow)Rows[index]; }
+            }
+
+            public int Count
+            {
+                get { return Rows.Count; }
+            }
+
+            public ExternalUserRow NewExternalUserRow()
+            {
+                return (ExternalUserRow)NewRow();
+            }
+
+            public void AddExternalUserRow(ExternalUserRow row)
+            {
+                Rows.Add(row);
+            }
+
+            public void RemoveExternalUserRow(ExternalUserRow row)
+            {
+                Rows.Remove(row);
+            }
+
+            protected override DataTable CreateInstance()
+            {
+                return new ExternalUserDataTable();
+            }
+
+            protected override DataRow NewRowFromBuilder(DataRowBuilder builder)
+            {
+                return new ExternalUserRow(builder);
+            }
+
+            protected override Type GetRowType()
+            {
+                return typeof(ExternalUserRow);
+            }
+        }
+
+        public partial class ExternalUserRow : DataRow
+        {
+            internal ExternalUserRow(DataRowBuilder builder) : base(builder)
+            {
+            }
+
+            public int ExternalUserID
+            {
+                get { return (int)this["ExternalUserID"]; }
+                set { this["ExternalUserID"] = value; }
+            }
+
+            public string Password
+            {
+                get { return (string)this["Password"]; }
+                set { this["Password"] = value; }
             }
         }
     }

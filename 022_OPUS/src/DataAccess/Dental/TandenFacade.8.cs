@@ -14,8 +14,6 @@ using System.Runtime.Serialization.Formatters.Binary;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.BusinessLogic.Controllers;
 using Microsoft.Web.Services3;
-using Microsoft.Web.Services3.Security;
-using Microsoft.Web.Services3.Security.Tokens;
 using OPUS.General;
 using OPUS.Main;
 

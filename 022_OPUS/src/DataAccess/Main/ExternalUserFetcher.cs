@@ -1,0 +1,33 @@
+// Written from its callers (ExternalServicesController, the user services of 019): reads the
+// external-user rows (table ExternalUser, linked from [User].ExternalUser_ID) into the
+// "ExternalUser" table of the given data set.
+using System.Collections;
+using System.Data;
+using System.Data.SqlClient;
+using system = System.Data.Common;
+
+namespace OPUS.DataAccess.Main
+{
+    public class ExternalUserFetcher : General.OPUSFetcher
+    {
+        public ExternalUserFetcher()
+        {
+        }
+
+        public virtual DataSet GetExternalUserByUserName(string userName, DataSet dataSet)
+        {
+            DataSetToUse = dataSet;
+            SelectString = "SELECT ExternalUser.* FROM ExternalUser " +
+                           "INNER JOIN [User] ON [User].ExternalUser_ID = ExternalUser.ExternalUserID " +
+                           "WHERE [User].Username = @UserName";
+            selectParamsArrList = new ArrayList();
+            selectParamsArrList.Add(new SqlParameter("@UserName", userName));
+            tableMapArray = new ArrayList();
+            tableMapArray.Add(new system.DataTableMapping("Table", "ExternalUser"));
+            UpdRowSource = UpdateRowSource.Both;
+            CmdType = CommandType.Text;
+            GetData();
+            return DataSetToUse;
+        }
+    }
+}

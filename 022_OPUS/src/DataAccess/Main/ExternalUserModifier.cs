@@ -1,0 +1,53 @@
+// Written from its caller (Facade.UpdatePermissionUser): writes the changed rows of the
+// "ExternalUser" table of a user data set (table ExternalUser) and removes deleted ones.
+using System.Data;
+using System.Data.SqlClient;
+
+namespace OPUS.DataAccess.Main
+{
+    public class ExternalUserModifier : General.OPUSModifier
+    {
+        public ExternalUserModifier()
+        {
+        }
+
+        public virtual DataSet UpdateExternalUserToSource(DataSet updatedDataSet)
+        {
+            if (updatedDataSet != null && updatedDataSet.Tables.Contains("ExternalUser"))
+            {
+                insertParams = new SqlParameter[1];
+                insertParams[0] = new SqlParameter("@Password", SqlDbType.NVarChar, 200, "Password");
+                InsertString = "INSERT INTO ExternalUser (Password) VALUES (@Password); " +
+                               "SELECT ExternalUserID FROM ExternalUser WHERE ExternalUserID = SCOPE_IDENTITY()";
+                updateParams = new SqlParameter[2];
+                updateParams[0] = new SqlParameter("@Password", SqlDbType.NVarChar, 200, "Password");
+                updateParams[1] = new SqlParameter("@ExternalUserID", SqlDbType.Int, 4, "ExternalUserID");
+                UpdateString = "UPDATE ExternalUser SET Password = @Password WHERE ExternalUserID = @ExternalUserID";
+                deleteParams = null;
+                DeleteString = "";
+                SourceTable = "ExternalUser";
+                CmdType = CommandType.Text;
+                SaveData(updatedDataSet, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None, UpdateRowSource.None);
+            }
+            return updatedDataSet;
+        }
+
+        public virtual DataSet DeleteExternalUserToSource(DataSet updatedDataSet)
+        {
+            if (updatedDataSet != null && updatedDataSet.Tables.Contains("ExternalUser"))
+            {
+                insertParams = null;
+                InsertString = "";
+                updateParams = null;
+                UpdateString = "";
+                deleteParams = new SqlParameter[1];
+                deleteParams[0] = new SqlParameter("@ExternalUserID", SqlDbType.Int, 4, "ExternalUserID");
+                DeleteString = "DELETE FROM ExternalUser WHERE ExternalUserID = @ExternalUserID";
+                SourceTable = "ExternalUser";
+                CmdType = CommandType.Text;
+                SaveData(updatedDataSet, UpdateRowSource.None, UpdateRowSource.None, UpdateRowSource.None);
+            }
+            return updatedDataSet;
+        }
+    }
+}
