@@ -256,7 +256,7 @@ namespace OPUS.General
             string nonAcsiiChars = "";
             foreach (Char c in charArray)
             {
-                int d = Convert.ToInt32(c);
+                int d = System.Convert.ToInt32(c);
                 if (d <= 127 && d >= 0)
                 {
                     // Despite the variable name, this collects the ASCII characters. A length

@@ -38,6 +38,9 @@ namespace OPUS.Main
         Business = 1,
         Employee = 2,
         User = 3,
+        Clinic = 4,
+        OPUS = 5,
+        Provider = 6,
     }
 
     /// <summary>

@@ -10,6 +10,7 @@ namespace OPUS.Main
 	{ 
 		ProductID = 1, 
 		PriceCode = 2, 
-		Taxa = 3 
+		Taxa = 3, 
+		PayerInvoice = 4 
 	};
 }

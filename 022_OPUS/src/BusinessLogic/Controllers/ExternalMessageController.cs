@@ -63,5 +63,13 @@ namespace OPUS.BusinessLogic.Controllers
         {
             return RemittanceResponse.GetAttachmentsFromKITHXml(ExternalMessage.ConvertBase64ToXml(messageBase64));
         }
+
+        /// <summary>
+        /// The receiving treater is known when the message carries an employee (as RemittanceController checks it).
+        /// </summary>
+        public bool CheckReceiverEmployeeExists(ExternalMessage message)
+        {
+            return message.Employee_ID != 0;
+        }
     }
 }

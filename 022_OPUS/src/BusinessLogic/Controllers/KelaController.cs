@@ -619,7 +619,7 @@ FROM Journal
 WHERE FaktID = @patientInvoiceId
   AND AnBetID IS NOT NULL;";
 
-            return SqlClientDataAccess.ExecuteScalar(Facade.Connection.LoginInfo.ConnectionString, sql, parameters) != DBNull.Value;
+            return SqlClientDataAccess.ExecuteScalar(BusinessLogic.Facade.Connection.LoginInfo.ConnectionString, sql, parameters) != DBNull.Value;
         }
 
         private int GetKelaInvoiceNumber(int invoiceId)
@@ -634,7 +634,7 @@ WHERE FaktID = @patientInvoiceId
 FROM Betaling
 WHERE id = @invoiceId;";
 
-            return (int) SqlClientDataAccess.ExecuteScalar(Facade.Connection.LoginInfo.ConnectionString, sql, parameters);
+            return (int) SqlClientDataAccess.ExecuteScalar(BusinessLogic.Facade.Connection.LoginInfo.ConnectionString, sql, parameters);
         }
 
         private KelaExport CreateEndingRecordOfThePayment(int count, DataSet mergedDS)
@@ -716,7 +716,7 @@ WHERE ActorID IN(
                   WHERE AnBetID = @otherPaymentIdentificationId
                     AND kode = 32004 );";
 
-            return (string) SqlClientDataAccess.ExecuteScalar(Facade.Connection.LoginInfo.ConnectionString, sql, parameters);
+            return (string) SqlClientDataAccess.ExecuteScalar(BusinessLogic.Facade.Connection.LoginInfo.ConnectionString, sql, parameters);
         }
         
         private bool HasMajorityPayer(int patientInvoiceId)
@@ -748,7 +748,7 @@ DECLARE @kelaAmount decimal(18,2) = ( SELECT SUM( FkHon )AS OtherPayerHon
 
 SELECT @otherPayerMax / (@totalInvoiced - @kelaAmount); ";
 
-            object result = SqlClientDataAccess.ExecuteScalar(Facade.Connection.LoginInfo.ConnectionString, sql, parameters);
+            object result = SqlClientDataAccess.ExecuteScalar(BusinessLogic.Facade.Connection.LoginInfo.ConnectionString, sql, parameters);
 
             // DBNull is returned when any of the sums is null, and it is treated as no majority.
             return result != DBNull.Value && (decimal)result >= new decimal(0.5);

@@ -70,6 +70,12 @@ namespace OPUS.BusinessLogic.Controllers
             return true;
         }
 
+        // Gap: the Libretto route is checked after Galbemex, which always answers true, so it is never chosen.
+        private bool UseLibretto()
+        {
+            return false;
+        }
+
         private bool IsUniversity()
         {
             var e = new RequestOpusVersionEventArgs();

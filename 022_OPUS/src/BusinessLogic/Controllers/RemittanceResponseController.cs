@@ -10,5 +10,21 @@ namespace OPUS.BusinessLogic.Controllers
         {
             _isSwedishRemittance = isSwedishRemittance;
         }
+
+        /// <summary>
+        /// The receiving treater is known when the response carries an employee (as RemittanceController checks it).
+        /// </summary>
+        public bool CheckReceiverEmployeeExists(Entities.ExternalMessage message)
+        {
+            return message.Employee_ID != 0;
+        }
+
+        /// <summary>
+        /// The receiving department is known when the response carries a business.
+        /// </summary>
+        public bool CheckReceiverCompanyExists(Entities.ExternalMessage message)
+        {
+            return message.Business_ID > 0;
+        }
     }
 }

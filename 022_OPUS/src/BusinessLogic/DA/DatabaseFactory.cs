@@ -23,14 +23,14 @@ namespace OPUS.BusinessLogic.DA
         }
 
         public static int ExecuteNonQuery(string commandText, SqlTransaction transaction = null, IEnumerable<SqlParameter> parameters = null,
-            int timeout = 30, CommandType commandType = CommandType.Text)
+            int? timeout = 30, CommandType commandType = CommandType.Text)
         {
             int rows = 0;
-            Run(commandText, transaction, parameters, null, timeout, commandType, cmd => rows = cmd.ExecuteNonQuery());
+            Run(commandText, transaction, parameters, null, timeout ?? 30, commandType, cmd => rows = cmd.ExecuteNonQuery());
             return rows;
         }
 
-        public static int ExecuteNonQueryNoTrans(string commandText, IEnumerable<SqlParameter> parameters)
+        public static int ExecuteNonQueryNoTrans(string commandText, IEnumerable<SqlParameter> parameters = null)
         {
             return ExecuteNonQuery(commandText, null, parameters);
         }
@@ -46,7 +46,7 @@ namespace OPUS.BusinessLogic.DA
             return (result == null || result == DBNull.Value) ? 0 : Convert.ToInt32(result);
         }
 
-        public static int ExecuteScalarNoTrans(string commandText, IEnumerable<SqlParameter> parameters)
+        public static int ExecuteScalarNoTrans(string commandText, IEnumerable<SqlParameter> parameters = null)
         {
             return ExecuteScalar(commandText, null, parameters);
         }

@@ -25,7 +25,7 @@ namespace OPUS.BusinessLogic.DA
 
         internal static ADO.TreatmentMacroAccessor TreatmentMacroAccessor
         {
-            get { return new ADO.TreatmentMacroAccessor(); }
+            get { return new ADO.TreatmentMacroAccessor(Facade.Connection.LoginInfo); }
         }
 
         internal static ADO.DentalAccessor Dental

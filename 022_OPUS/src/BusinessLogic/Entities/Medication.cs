@@ -14,5 +14,7 @@ namespace OPUS.BusinessLogic.Entities
         public string Dosage { get; set; }
         public string Strenght { get; set; }
         public string PharmaceuticalsUnstructured { get; set; }
+        public string UsageArea { get; set; }
+        public DateTime? DiscontinuationDate { get; set; }
     }
 }

@@ -80,7 +80,7 @@ namespace OPUS.Data.Main
     { NotEqual, Equal, LIKE, IsNotNull }
 
     public enum CondFunctionType 
-    { None, Left, Right, Year, Month, Day }
+    { None, Left, Right, Year, Month, Day, RemoveWhiteSpace }
 
     public enum CondCompareType 
     { Text, Number, Date };

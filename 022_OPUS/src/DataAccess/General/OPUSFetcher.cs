@@ -377,7 +377,7 @@ namespace OPUS.DataAccess.General
 		}
 
 		//can override these 4 methods to set primary and foreignkeys
-		protected virtual void SetPrimaryKeyConstraint(DataSet ds, string tableName, string[] columnNames)
+		protected virtual void SetPrimaryKeyConstraint(DataSet ds, string tableName, params string[] columnNames)
 		{
 			// GetUpperBound(0) is the last index, so three names give 2 and the array needs
 			// upperBound+1 slots; an empty array gives -1 and a zero-length key array.

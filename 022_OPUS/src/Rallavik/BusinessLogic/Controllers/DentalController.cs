@@ -5,6 +5,7 @@ using System.Data;
 using log4net;
 using System.Data.SqlClient;
 using static OPUS.BusinessLogic.DA.FacadeDB;
+using OPUS.BusinessLogic.DA;
 
 
 namespace OPUS.BusinessLogic.Controllers

@@ -74,7 +74,7 @@ namespace OPUS.BusinessLogic.Controllers
                     {
                         webSettings.MerchantID = (Guid)r["MerchantID"];
                         webSettings.TestMode = (bool)r["TestMode"];
-                        webSettings.MerchantSecret = Blowfish.Decrypt("YOUR_BLOWFISH_KEY", Convert.ToString(r["Password"]));
+                        webSettings.MerchantSecret = Blowfish.Decrypt("YOUR_BLOWFISH_KEY", System.Convert.ToString(r["Password"]));
                     }
                 }
             }
@@ -251,18 +251,18 @@ WHERE ExportedInvoiceBatch_GUID = @ExportedInvoiceBatchGUID AND Betaling_ID = @I
             phase += " ";
 
             double referencePrice = 0;
-            if (!Convert.IsDBNull(dataRow["FKHon"]))
+            if (!System.Convert.IsDBNull(dataRow["FKHon"]))
             {
-                referencePrice = Convert.ToDouble(dataRow["FKHon"]);
+                referencePrice = System.Convert.ToDouble(dataRow["FKHon"]);
             }
 
             var hon = (double) dataRow["Hon"];
             hon = Math.Round(hon, 2);
             // FKHon2 replaces FKHon only when the first reference price is above the rounded fee.
             // For example, with Hon 500.00, FKHon 650 and FKHon2 480, the text shows 480.00.
-            if (referencePrice > hon && !Convert.IsDBNull(dataRow["FKHon2"]))
+            if (referencePrice > hon && !System.Convert.IsDBNull(dataRow["FKHon2"]))
             {
-                referencePrice = Convert.ToDouble(dataRow["FKHon2"]);
+                referencePrice = System.Convert.ToDouble(dataRow["FKHon2"]);
             }
 
             string hprText = "";

@@ -9,7 +9,7 @@ namespace OPUS.BusinessLogic.Entities
 {
     public class RivrWebserviceSettings
     {
-        public Guid MerchantID { get; set; }
+        public Guid? MerchantID { get; set; }
         public bool TestMode { get; set; }
         public string MerchantSecret { get; set; }
 
