@@ -1,7 +1,7 @@
 using System;
 using System.Data.SqlClient;
 using OPUS.Main;
-using OPUS.DataAccess.DBManager;
+using static OPUS.DataAccess.DBManager;
 
 namespace OPUS.DataAccess 
 {
@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /* ***SP Version ***
          * 1500    created
          */
-        [OpusDB("SelectSocialInsuranceDynamicByID",2514,OpusAppVer.Opus60,0,OpusBuild.MaxValue,OpusAppVer.Opus62,1500)]
+        [OpusDB("SelectSocialInsuranceDynamicByID",2514,OpusAppVer.Opus60,0,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1500)]
         public SP SelectSocialInsuranceDynamicByID1500() 
         {
             // Each method builds one script; the name and version numbers passed to SP repeat
@@ -54,7 +54,7 @@ namespace OPUS.DataAccess
         }//end SelectSocialInsuranceDynamicByID()
         #endregion
         #region SelectSocialServiceDynamic
-        [OpusDB("SelectSocialServiceDynamic",2489,OpusAppVer.Opus60,0,OpusBuild.MaxValue,OpusAppVer.Opus62,1500)]
+        [OpusDB("SelectSocialServiceDynamic",2489,OpusAppVer.Opus60,0,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1500)]
         public SP SelectSocialServiceDynamic1500() 
         {
             SP s = new SP("SelectSocialServiceDynamic",OpusAppVer.Opus60,0,"", OpusAppVer.Opus62,1500);
@@ -93,7 +93,7 @@ namespace OPUS.DataAccess
         /* ***SP Version ***
          * 1522 (1228)    created
          */
-        [OpusDB("SelectPlannerByID",1580,OpusAppVer.Opus60,1228,OpusBuild.MaxValue,OpusAppVer.Opus62,1522)]
+        [OpusDB("SelectPlannerByID",1580,OpusAppVer.Opus60,1228,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1522)]
         public SP SelectPlannerByID1522() 
         {
             SP s = new SP("SelectPlannerByID",OpusAppVer.Opus60,1228,"",OpusAppVer.Opus62, 1522);
@@ -126,7 +126,7 @@ namespace OPUS.DataAccess
         /* ***SP Version ***
          * 1522 (1228)    created
          */
-        [OpusDB("InsertPlanner",1590,OpusAppVer.Opus60,1228,OpusBuild.MaxValue,OpusAppVer.Opus62,1522)]
+        [OpusDB("InsertPlanner",1590,OpusAppVer.Opus60,1228,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1522)]
         public SP InsertPlanner1522() 
         {
             SP s = new SP("InsertPlanner",OpusAppVer.Opus60,1228,"",OpusAppVer.Opus62, 1522);
@@ -176,7 +176,7 @@ namespace OPUS.DataAccess
         /* ***SP Version ***
          * 1522 (1228)    created
          */
-        [OpusDB("UpdatePlanner",1600,OpusAppVer.Opus60,1228,OpusBuild.MaxValue,OpusAppVer.Opus62,1522)]
+        [OpusDB("UpdatePlanner",1600,OpusAppVer.Opus60,1228,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1522)]
         public SP UpdatePlanner1522() 
         {
             SP s = new SP("UpdatePlanner",OpusAppVer.Opus60,1228,"",OpusAppVer.Opus62, 1522);
@@ -227,7 +227,7 @@ namespace OPUS.DataAccess
         /* ***SP Version ***
          * 1522 (1128)    created
          */
-        [OpusDB("SelectPlannerList",1620,OpusAppVer.Opus60,1128,OpusBuild.MaxValue,OpusAppVer.Opus62,1522)]
+        [OpusDB("SelectPlannerList",1620,OpusAppVer.Opus60,1128,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1522)]
         public SP SelectPlannerList1522() 
         {
             SP s = new SP("SelectPlannerList",OpusAppVer.Opus60, 1128,"",OpusAppVer.Opus62, 1522);
@@ -256,7 +256,7 @@ namespace OPUS.DataAccess
         }//end SelectPlannerList()
         #endregion
         #region InsertBooking
-        [OpusDB("InsertBooking",1810,OpusAppVer.Opus60,1183,OpusBuild.MaxValue,OpusAppVer.Opus62,1526)]
+        [OpusDB("InsertBooking",1810,OpusAppVer.Opus60,1183,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1526)]
         public SP InsertBooking1526() 
         {
             SP s = new SP("InsertBooking",OpusAppVer.Opus60,1183,"",OpusAppVer.Opus62,1526);
@@ -335,7 +335,7 @@ namespace OPUS.DataAccess
         }//end InsertBooking()
         #endregion
         #region UpdateBooking
-        [OpusDB("UpdateBooking",1820,OpusAppVer.Opus60,0,OpusBuild.MaxValue,OpusAppVer.Opus62,1526)]
+        [OpusDB("UpdateBooking",1820,OpusAppVer.Opus60,0,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1526)]
         public SP UpdateBooking1526() 
         {
             // This script version applies from build 0 onward, unlike InsertBooking, whose
@@ -413,7 +413,7 @@ namespace OPUS.DataAccess
         /// This version continues from the build where InsertBooking1526 stops (1526) and adds
         /// DeliveryMessageType, CreatedInWorkScheduleMode and Deleted_ID.
         /// </summary>
-        [OpusDB("InsertBooking",1810,OpusAppVer.Opus60,1526,OpusBuild.MaxValue,OpusAppVer.Opus62,1679)]
+        [OpusDB("InsertBooking",1810,OpusAppVer.Opus60,1526,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1679)]
         public SP InsertBooking1679() 
         {
             SP s = new SP("InsertBooking",OpusAppVer.Opus60,1526,"",OpusAppVer.Opus62,1679);
@@ -494,7 +494,7 @@ namespace OPUS.DataAccess
         /// This version starts at build 1679, where InsertBooking1679 stops, and adds SMSReminder.
         /// The versions chain 1183 to 1526 to 1679 to 1945 with no gaps.
         /// </summary>
-        [OpusDB("InsertBooking",1810,OpusAppVer.Opus62,1679,OpusBuild.MaxValue,OpusAppVer.Opus71,1945)]
+        [OpusDB("InsertBooking",1810,OpusAppVer.Opus62,1679,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71,1945)]
         public SP InsertBooking1945() 
         {
             SP s = new SP("InsertBooking",OpusAppVer.Opus62,1679,"",OpusAppVer.Opus71,1945);

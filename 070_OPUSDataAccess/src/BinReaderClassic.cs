@@ -113,7 +113,7 @@ namespace OPUS.DataAccess
                 }
                 empNo = empNo.Trim();
                 i = 0;
-                while (Functions.IsInteger(empNo))
+                while (OPUS.General.Functions.IsInteger(empNo))
                 {
                     SA = varBin.Substring(162 + 98 * i, 30);
                     title = "";
@@ -230,7 +230,7 @@ namespace OPUS.DataAccess
                     }
                     businessNo = businessNo.Trim();
 
-                    while (Functions.IsInteger(businessNo))
+                    while (OPUS.General.Functions.IsInteger(businessNo))
                     {
                         BA = varBin.Substring(10009 + 58 * i, 50);
                         businessName = "";
@@ -284,7 +284,7 @@ namespace OPUS.DataAccess
                         businessNo += Convert.ToChar(colBokstav).ToString();
                     }
                     businessNo = businessNo.Trim();
-                    while (Functions.IsInteger(businessNo))
+                    while (OPUS.General.Functions.IsInteger(businessNo))
                     {
                         BA = varBin.Substring(40009 + 58 * i, 50);
                         businessName = "";
@@ -335,7 +335,7 @@ namespace OPUS.DataAccess
                         businessNo += Convert.ToChar(colBokstav).ToString();
                     }
                     businessNo = businessNo.Trim();
-                    while (Functions.IsInteger(businessNo))
+                    while (OPUS.General.Functions.IsInteger(businessNo))
                     {
                         BA = varBin.Substring(164 + 233 * i, 100);
                         businessName = "";
@@ -752,7 +752,7 @@ namespace OPUS.DataAccess
                         employeeId += Convert.ToChar(colBokstav).ToString();
                     }
                     employeeId = employeeId.Trim();
-                    while (Functions.IsInteger(employeeId))
+                    while (OPUS.General.Functions.IsInteger(employeeId))
                     {
                         colArrTandLak.Add(employeeId.Trim());
                         if (employeeId == "01" || employeeId == "03")
@@ -788,7 +788,7 @@ namespace OPUS.DataAccess
                         employeeId += Convert.ToChar(colBokstav).ToString();
                     }
                     employeeId = employeeId.Trim();
-                    while (Functions.IsInteger(employeeId))
+                    while (OPUS.General.Functions.IsInteger(employeeId))
                     {
                         colArrTandLak.Add(employeeId.Trim());
                         if (employeeId == "01" || employeeId == "03")

@@ -20,7 +20,7 @@ namespace OPUS.DataAccess
         Int16 _orderNum;                            // Due to the fact that compile time the commands are collected in arrays, 
         // a new order number must be given besides the version number.
         // The commands will then be sorted before compiled
-        OpusBuild _build = OpusBuild.All;           // Indicates whether the change will be sent to the OPUS 06 or OPUS_Teknik:
+        OpusBuild _build = OPUS.Main.OpusBuild.General;           // Indicates whether the change will be sent to the OPUS 06 or OPUS_Teknik:
         /// <summary>
         /// An ExpAppVer of 0 means the change never expires.
         /// </summary>

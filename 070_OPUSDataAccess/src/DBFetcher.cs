@@ -11,7 +11,6 @@ using System.Windows.Forms;
 
 using OPUS.General;
 using OPUS.DataAccess.General;
-using OPUS.BusinessLogic.DBManager;
 
 namespace OPUS.DataAccess
 {

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
     using OPUS.Main;
     internal partial class OpusSP
     {
-        [OpusDB("SelectBookingDynamic", 1800, OpusAppVer.Opus60, 0, OpusBuild.Current, OpusAppVer.Opus60, 1146)]
+        [OpusDB("SelectBookingDynamic", 1800, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1146)]
         public SP SelectBookingDynamic1146()
         {
             SP sp = new SP("SelectBookingDynamic", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1146);
@@ -202,7 +202,7 @@ namespace OPUS.DataAccess
         /// Same optional result sets as the date-range version, but for one booking and with static
         /// SQL, since only an integer id filters.
         /// </summary>
-        [OpusDB("SelectBookingDynamicByID", 1780, OpusAppVer.Opus60, 0, OpusBuild.Current, OpusAppVer.Opus60, 1146)]
+        [OpusDB("SelectBookingDynamicByID", 1780, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1146)]
         public SP SelectBookingDynamicByID1146()
         {
             SP sp = new SP("SelectBookingDynamicByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1146);
@@ -300,7 +300,7 @@ namespace OPUS.DataAccess
         /// Lists active price lists of type 1, the treatment codes, then schedulable treatments
         /// with their rates, in that fixed result-set order.
         /// </summary>
-        [OpusDB("SelectTreatmentSchedularPriceList", 2380, OpusAppVer.Opus60, 0, OpusBuild.Current, OpusAppVer.Opus60, 1153)]
+        [OpusDB("SelectTreatmentSchedularPriceList", 2380, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1153)]
         public SP SelectTreatmentSchedularPriceList1153()
         {
             SP sp = new SP("SelectTreatmentSchedularPriceList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1153);
@@ -343,7 +343,7 @@ namespace OPUS.DataAccess
         /// Later version of InsertRecord that adds the trailing parameters and columns; both
         /// versions share the same procedure name and differ in the version range in the attribute.
         /// </summary>
-        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus60, 1153, OpusBuild.Current, OpusAppVer.Opus62, 1586)]
+        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus60, 1153, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1586)]
         public SP InsertRecord1586()
         {
             SP sp = new SP("InsertRecord", OpusAppVer.Opus60, 1153, "", OpusAppVer.Opus62, 1586);
@@ -404,7 +404,7 @@ namespace OPUS.DataAccess
         /// Earlier InsertRecord covering versions up to 1153, without the extended columns; its
         /// range ends where the later version's begins.
         /// </summary>
-        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus60, 0, OpusBuild.Current, OpusAppVer.Opus60, 1153)]
+        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1153)]
         public SP InsertRecord1153()
         {
             SP sp = new SP("InsertRecord", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1153);

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess {
 	{
 		#region IHP-medicinregister
 
-		[OpusDB(2155, OpusAppVer.Opus71, 2155, OpusBuild.Any)]
+		[OpusDB(2155, OpusAppVer.Opus71, 2155, OPUS.Main.OpusBuild.General)]
 		public void Update2155()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.eksjukvard_registrering, true);
@@ -31,7 +31,7 @@ namespace OPUS.DataAccess {
 			this.MSSQLDM.ExecuteSQL(cmd.ToString());
 		}
 
-		[OpusDB(2156, OpusAppVer.Opus71, 2156, OpusBuild.Any)]
+		[OpusDB(2156, OpusAppVer.Opus71, 2156, OPUS.Main.OpusBuild.General)]
 		public void Update2156()
 		{
 			// Both settings are registered whether or not the column already exists. Only the
@@ -44,14 +44,14 @@ namespace OPUS.DataAccess {
 			}
 		}
 
-		[OpusDB(2157, OpusAppVer.Opus71, 2157, OpusBuild.Any)]
+		[OpusDB(2157, OpusAppVer.Opus71, 2157, OPUS.Main.OpusBuild.General)]
 		public void Update2157()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.BarnAtgard, true);
 		}
 
 
-		[OpusDB(2158, OpusAppVer.Opus71, 2158, OpusBuild.Any)]
+		[OpusDB(2158, OpusAppVer.Opus71, 2158, OPUS.Main.OpusBuild.General)]
 		public void Update2158()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntityGroup"], (int)EntityGroup.PacsPermissions, true);
@@ -61,7 +61,7 @@ namespace OPUS.DataAccess {
 
 		#region IHP-password strength
 
-		[OpusDB(2159, OpusAppVer.Opus71, 2159, OpusBuild.Any)]
+		[OpusDB(2159, OpusAppVer.Opus71, 2159, OPUS.Main.OpusBuild.General)]
 		public void Update2159()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)SettingID.ExternalUser_PassMinLength, true);
@@ -98,7 +98,7 @@ namespace OPUS.DataAccess {
 
 		#region GetRejected
 
-		[OpusDB(2160, OpusAppVer.Opus71, 2160, OpusBuild.Any)]
+		[OpusDB(2160, OpusAppVer.Opus71, 2160, OPUS.Main.OpusBuild.General)]
 		public void Update2160()
 		{
 			StringBuilder cmd = new StringBuilder();
@@ -118,7 +118,7 @@ namespace OPUS.DataAccess {
 
 		#region TreatmentMakroExpanded
 
-		[OpusDB(2161, OpusAppVer.Opus71, 2161, OpusBuild.Any)]
+		[OpusDB(2161, OpusAppVer.Opus71, 2161, OPUS.Main.OpusBuild.General)]
 		public void Update2161()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.TreatmentMakroView, true);
@@ -148,7 +148,7 @@ namespace OPUS.DataAccess {
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.TreatmentMakroView0, true);
 		}
 
-		[OpusDB(2162, OpusAppVer.Opus71, 2162, OpusBuild.Any)]
+		[OpusDB(2162, OpusAppVer.Opus71, 2162, OPUS.Main.OpusBuild.General)]
 		public void Update2162()
 		{
 		}
@@ -157,7 +157,7 @@ namespace OPUS.DataAccess {
 
 		#region SelectSPApplication
 
-		[OpusDB(2173, OpusAppVer.Opus71, 2173, OpusBuild.Any)]
+		[OpusDB(2173, OpusAppVer.Opus71, 2173, OPUS.Main.OpusBuild.General)]
 		public void Update2173()
 		{
 			DM.CreateSP("SelectApplication");
@@ -167,7 +167,7 @@ namespace OPUS.DataAccess {
 
 		#region TreatmentMakroSE; ICD
 
-		[OpusDB(2174, OpusAppVer.Opus71, 2174, OpusBuild.Any)]
+		[OpusDB(2174, OpusAppVer.Opus71, 2174, OPUS.Main.OpusBuild.General)]
 		public void Update2174()
 		{
 		}
@@ -176,7 +176,7 @@ namespace OPUS.DataAccess {
 
 		#region CustomerHistoryActive
 
-		[OpusDB(2175, OpusAppVer.Opus71, 2175, OpusBuild.Any)]
+		[OpusDB(2175, OpusAppVer.Opus71, 2175, OPUS.Main.OpusBuild.General)]
 		public void Update2175()
 		{
 			if (!DM.ObjectExist(ObjectType.Column, "CustomerHistory", "Active")) {
@@ -188,7 +188,7 @@ namespace OPUS.DataAccess {
 
 		#region PKI-Login
 
-		[OpusDB(2176, OpusAppVer.Opus71, 2176, OpusBuild.Any)]
+		[OpusDB(2176, OpusAppVer.Opus71, 2176, OPUS.Main.OpusBuild.General)]
 		public void Update2176()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)SettingID.User_PKI_Support, true);
@@ -214,7 +214,7 @@ namespace OPUS.DataAccess {
 
 		#region Resource
 
-		[OpusDB(2177, OpusAppVer.Opus71, 2177, OpusBuild.Any)]
+		[OpusDB(2177, OpusAppVer.Opus71, 2177, OPUS.Main.OpusBuild.General)]
 		public void Update2177()
 		{
 			// The column is added before the permission entity is registered.
@@ -228,7 +228,7 @@ namespace OPUS.DataAccess {
 
 		#region FixSetting
 
-		[OpusDB(2178, OpusAppVer.Opus71, 2178, OpusBuild.Any)]
+		[OpusDB(2178, OpusAppVer.Opus71, 2178, OPUS.Main.OpusBuild.General)]
 		public void Update2178()
 		{
 		}
@@ -237,7 +237,7 @@ namespace OPUS.DataAccess {
 
 		#region AuditTimeCompletedRestore
 
-		[OpusDB(2179, OpusAppVer.Opus71, 2179, OpusBuild.Any)]
+		[OpusDB(2179, OpusAppVer.Opus71, 2179, OPUS.Main.OpusBuild.General)]
 		public void Update2179()
 		{
 		}
@@ -246,7 +246,7 @@ namespace OPUS.DataAccess {
 
 		#region SKV-StatisticalData
 
-		[OpusDB(2180, OpusAppVer.Opus71, 2180, OpusBuild.Any)]
+		[OpusDB(2180, OpusAppVer.Opus71, 2180, OPUS.Main.OpusBuild.General)]
 		public void Update2180()
 		{
 		}
@@ -255,7 +255,7 @@ namespace OPUS.DataAccess {
 
 		#region PermissionLog
 
-		[OpusDB(2181, OpusAppVer.Opus71, 2181, OpusBuild.Any)]
+		[OpusDB(2181, OpusAppVer.Opus71, 2181, OPUS.Main.OpusBuild.General)]
 		public void Update2181()
 		{
 			// A database without the table gets it from its definition. A database that already
@@ -285,7 +285,7 @@ namespace OPUS.DataAccess {
 			}
 		}
 
-		[OpusDB(2182, OpusAppVer.Opus71, 2182, OpusBuild.Any)]
+		[OpusDB(2182, OpusAppVer.Opus71, 2182, OPUS.Main.OpusBuild.General)]
 		public void Update2182()
 		{
 		}
@@ -294,12 +294,12 @@ namespace OPUS.DataAccess {
 
 		#region SKV-StatisticalData2
 
-		[OpusDB(2183, OpusAppVer.Opus71, 2183, OpusBuild.Any)]
+		[OpusDB(2183, OpusAppVer.Opus71, 2183, OPUS.Main.OpusBuild.General)]
 		public void Update2183()
 		{
 		}
 
-		[OpusDB(2184, OpusAppVer.Opus71, 2184, OpusBuild.Any)]
+		[OpusDB(2184, OpusAppVer.Opus71, 2184, OPUS.Main.OpusBuild.General)]
 		public void Update2184()
 		{
 			if (!DM.ObjectExist(ObjectType.Column, "PermissionHistory", "NewPermission")) {
@@ -311,7 +311,7 @@ namespace OPUS.DataAccess {
 
 		#region TreatmentMakroSipsGrid
 
-		[OpusDB(2185, OpusAppVer.Opus71, 2185, OpusBuild.Any)]
+		[OpusDB(2185, OpusAppVer.Opus71, 2185, OPUS.Main.OpusBuild.General)]
 		public void Update2185()
 		{
 			if (!DM.ObjectExist(ObjectType.Column, "lnkTreatmentMakroTreatment", "Number")) {
@@ -323,7 +323,7 @@ namespace OPUS.DataAccess {
 
 		#region InvoiceExportID
 
-		[OpusDB(2186, OpusAppVer.Opus71, 2186, OpusBuild.Any)]
+		[OpusDB(2186, OpusAppVer.Opus71, 2186, OPUS.Main.OpusBuild.General)]
 		public void Update2186()
 		{
 			if (!DM.ObjectExist(ObjectType.Column, "CountyActor", "InvoiceExportID")) {
@@ -341,7 +341,7 @@ namespace OPUS.DataAccess {
 
 		#region SearchFreeWorkPeriodsBELSAVEL
 
-		[OpusDB(2187, OpusAppVer.Opus71, 2187, OpusBuild.Any)]
+		[OpusDB(2187, OpusAppVer.Opus71, 2187, OPUS.Main.OpusBuild.General)]
 		public void Update2187()
 		{
 			DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
@@ -351,7 +351,7 @@ namespace OPUS.DataAccess {
 
 		#region GetStatusIS
 
-		[OpusDB(2188, OpusAppVer.Opus71, 2188, OpusBuild.Any)]
+		[OpusDB(2188, OpusAppVer.Opus71, 2188, OPUS.Main.OpusBuild.General)]
 		public void Update2188()
 		{
 		}
@@ -360,7 +360,7 @@ namespace OPUS.DataAccess {
 
 		#region ClosestAvailableResource
 
-		[OpusDB(2189, OpusAppVer.Opus71, 2189, OpusBuild.Any)]
+		[OpusDB(2189, OpusAppVer.Opus71, 2189, OPUS.Main.OpusBuild.General)]
 		public void Update2189()
 		{
 			DM.CreateSP("InsertRecord");
@@ -370,7 +370,7 @@ namespace OPUS.DataAccess {
 		
 		#region HasXrayImage
 
-		[OpusDB(2190, OpusAppVer.Opus71, 2190, OpusBuild.Any)]
+		[OpusDB(2190, OpusAppVer.Opus71, 2190, OPUS.Main.OpusBuild.General)]
 		public void Update2190()
 		{
 		}
@@ -379,7 +379,7 @@ namespace OPUS.DataAccess {
 		
 		#region KallelserSubColumn
 
-		[OpusDB(2191, OpusAppVer.Opus71, 2191, OpusBuild.Any)]
+		[OpusDB(2191, OpusAppVer.Opus71, 2191, OPUS.Main.OpusBuild.General)]
 		public void Update2191()
 		{
 			
@@ -389,7 +389,7 @@ namespace OPUS.DataAccess {
 
 		#region RecordTextTables
 
-		[OpusDB(2192, OpusAppVer.Opus71, 2192, OpusBuild.Any)]
+		[OpusDB(2192, OpusAppVer.Opus71, 2192, OPUS.Main.OpusBuild.General)]
 		public void Update2192()
 		{
 			DM.CreateSP("SelectRecordTextTables");
@@ -399,7 +399,7 @@ namespace OPUS.DataAccess {
 
 		#region ClosestResource
 
-		[OpusDB(2193, OpusAppVer.Opus71, 2193, OpusBuild.Any)]
+		[OpusDB(2193, OpusAppVer.Opus71, 2193, OPUS.Main.OpusBuild.General)]
 		public void Update2193()
 		{
 		}
@@ -408,7 +408,7 @@ namespace OPUS.DataAccess {
 
 		#region ProcessRunLog
 
-		[OpusDB(2194, OpusAppVer.Opus71, 2194, OpusBuild.Any)]
+		[OpusDB(2194, OpusAppVer.Opus71, 2194, OPUS.Main.OpusBuild.General)]
 		public void Update2194()
 		{
 		}
@@ -417,7 +417,7 @@ namespace OPUS.DataAccess {
 
 		#region UpdateSPReffResTreat
 
-		[OpusDB(2195, OpusAppVer.Opus71, 2195, OpusBuild.Any)]
+		[OpusDB(2195, OpusAppVer.Opus71, 2195, OPUS.Main.OpusBuild.General)]
 		public void Update2195()
 		{
 		}
@@ -446,7 +446,7 @@ namespace OPUS.DataAccess {
 
 		#region KlinikPasientStatusFreetext
 
-		[OpusDB(2200, OpusAppVer.Opus71, 2200, OpusBuild.Any)]
+		[OpusDB(2200, OpusAppVer.Opus71, 2200, OPUS.Main.OpusBuild.General)]
 		public void Update2200()
 		{
 			if (!DM.ObjectExist(ObjectType.Column, "lnkKlinikPasient", "StatusFreeText")) {
@@ -494,7 +494,7 @@ namespace OPUS.DataAccess {
 
 		#region EConomysettingsForEntity
 
-		[OpusDB(2203, OpusAppVer.Opus71, 2203, OpusBuild.Any)]
+		[OpusDB(2203, OpusAppVer.Opus71, 2203, OPUS.Main.OpusBuild.General)]
 		public void Update2203()
 		{
 			if (!DM.ObjectExist(ObjectType.Column, "EconomySettingActor", "EKelaFee")) {
@@ -512,7 +512,7 @@ namespace OPUS.DataAccess {
 
 		#region PagingInPivotgridreporting
 
-		[OpusDB(2204, OpusAppVer.Opus71, 2204, OpusBuild.Any)]
+		[OpusDB(2204, OpusAppVer.Opus71, 2204, OPUS.Main.OpusBuild.General)]
 		public void Update2204()
 		{
 		}
@@ -521,7 +521,7 @@ namespace OPUS.DataAccess {
 
 		#region ScheduleColumnClosestResource
 
-		[OpusDB(2205, OpusAppVer.Opus71, 2205, OpusBuild.Any)]
+		[OpusDB(2205, OpusAppVer.Opus71, 2205, OPUS.Main.OpusBuild.General)]
 		public void Update2205()
 		{
 			DM.CreateSP("SearchFreeWorkPeriods");
@@ -531,7 +531,7 @@ namespace OPUS.DataAccess {
 
 		#region PivotPatient&Tandvard
 
-		[OpusDB(2206, OpusAppVer.Opus71, 2206, OpusBuild.Any)]
+		[OpusDB(2206, OpusAppVer.Opus71, 2206, OPUS.Main.OpusBuild.General)]
 		public void Update2206()
 		{
 			// The XML is placed inside a single-quoted SQL literal. It must therefore contain no
@@ -543,7 +543,7 @@ namespace OPUS.DataAccess {
 
 		#endregion
 
-		[OpusDB(2207, OpusAppVer.Opus71, 2207, OpusBuild.Any)]
+		[OpusDB(2207, OpusAppVer.Opus71, 2207, OPUS.Main.OpusBuild.General)]
 		public void Update2207()
 		{
 			StringBuilder cmd = new StringBuilder();
@@ -557,14 +557,14 @@ namespace OPUS.DataAccess {
 			this.MSSQLDM.ExecuteSQL(cmd.ToString());
 		}
 
-		[OpusDB(2208, OpusAppVer.Opus71, 2208, OpusBuild.Any)]
+		[OpusDB(2208, OpusAppVer.Opus71, 2208, OPUS.Main.OpusBuild.General)]
 		public void Update2208()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)SettingID.Grid_AllowFiltering, true);
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)SettingID.Grid_AllowGroupSummaryEdit, true);
 		}
 
-		[OpusDB(2209, OpusAppVer.Opus71, 2209, OpusBuild.Any)]
+		[OpusDB(2209, OpusAppVer.Opus71, 2209, OPUS.Main.OpusBuild.General)]
 		public void Update2209()
 		{
 			// The code is copied only where Journal.TakstIDRef is non-empty. A NULL code also
@@ -573,14 +573,14 @@ namespace OPUS.DataAccess {
 			this.MSSQLDM.ExecuteSQL("UPDATE SeStatisticalVisitTreatments SET SeStatisticalVisitTreatments.TreatmentCode = Journal.TakstIDRef FROM SeStatisticalVisitTreatments INNER JOIN Journal ON SeStatisticalVisitTreatments.Record_ID = Journal.ID WHERE Journal.TakstIDRef <> ''");
 		}
 
-		[OpusDB(2210, OpusAppVer.Opus71, 2210, OpusBuild.Any)]
+		[OpusDB(2210, OpusAppVer.Opus71, 2210, OPUS.Main.OpusBuild.General)]
 		public void Update2210()
 		{
 		}
 
 		#region InvoicePaymentFile
 
-		[OpusDB(2211, OpusAppVer.Opus71, 2211, OpusBuild.Any)]
+		[OpusDB(2211, OpusAppVer.Opus71, 2211, OPUS.Main.OpusBuild.General)]
 		public void Update2211()
 		{
 			if (DM.ObjectExist(ObjectType.Table, "InvoicePaymentFile", "InvoicePaymentFile")) {
@@ -612,7 +612,7 @@ namespace OPUS.DataAccess {
 
 		#region XRayControls
 
-		[OpusDB(2216, OpusAppVer.Opus71, 2216, OpusBuild.Any)]
+		[OpusDB(2216, OpusAppVer.Opus71, 2216, OPUS.Main.OpusBuild.General)]
 		public void Update2216()
 		{
 			// Created only when missing. The two settings are registered in either case.
@@ -628,7 +628,7 @@ namespace OPUS.DataAccess {
 
 		#region CapitationUpdates
 
-		[OpusDB(2217, OpusAppVer.Opus71, 2217, OpusBuild.Any)]
+		[OpusDB(2217, OpusAppVer.Opus71, 2217, OPUS.Main.OpusBuild.General)]
 		public void Update2217()
 		{
 			// Recreates the procedure already created in 2189.
@@ -639,7 +639,7 @@ namespace OPUS.DataAccess {
 
 		#region UpdateDarwino
 
-		[OpusDB(2218, OpusAppVer.Opus71, 2218, OpusBuild.Any)]
+		[OpusDB(2218, OpusAppVer.Opus71, 2218, OPUS.Main.OpusBuild.General)]
 		public void Update2218()
 		{
 		}
@@ -648,7 +648,7 @@ namespace OPUS.DataAccess {
 
 		#region RebookIsTreatment
 
-		[OpusDB(2219, OpusAppVer.Opus71, 2219, OpusBuild.Any)]
+		[OpusDB(2219, OpusAppVer.Opus71, 2219, OPUS.Main.OpusBuild.General)]
 		public void Update2219()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.Administration, true);
@@ -690,7 +690,7 @@ namespace OPUS.DataAccess {
 
 		#region ReCreateSPSelectUsers
 
-		[OpusDB(2220, OpusAppVer.Opus71, 2220, OpusBuild.Any)]
+		[OpusDB(2220, OpusAppVer.Opus71, 2220, OPUS.Main.OpusBuild.General)]
 		public void Update2220()
 		{
 		}
@@ -699,7 +699,7 @@ namespace OPUS.DataAccess {
 
 		#region SelectScheduleSingleHeaderAP
 
-		[OpusDB(2221, OpusAppVer.Opus71, 2221, OpusBuild.Any)]
+		[OpusDB(2221, OpusAppVer.Opus71, 2221, OPUS.Main.OpusBuild.General)]
 		public void Update2221()
 		{
 		}
@@ -708,7 +708,7 @@ namespace OPUS.DataAccess {
 
 		#region Version2
 
-		[OpusDB(2222, OpusAppVer.Opus71, 2222, OpusBuild.Any)]
+		[OpusDB(2222, OpusAppVer.Opus71, 2222, OPUS.Main.OpusBuild.General)]
 		public void Update2222()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.MainDataUser, true);
@@ -718,7 +718,7 @@ namespace OPUS.DataAccess {
 
 		#region RemoveLanding
 
-		[OpusDB(2223, OpusAppVer.Opus71, 2223, OpusBuild.Any)]
+		[OpusDB(2223, OpusAppVer.Opus71, 2223, OPUS.Main.OpusBuild.General)]
 		public void Update2223()
 		{
 		}
@@ -734,7 +734,7 @@ namespace OPUS.DataAccess {
 		#region CustomerHistory
 		#endregion
 
-		[OpusDB(2229, OpusAppVer.Opus71, 2229, OpusBuild.Any)]
+		[OpusDB(2229, OpusAppVer.Opus71, 2229, OPUS.Main.OpusBuild.General)]
 		public void Update2229()
 		{
 			if (!DM.ObjectExist(ObjectType.Column, "CountyActor", "DemandSpecialCondition")) {
@@ -749,7 +749,7 @@ namespace OPUS.DataAccess {
 
 		#region users
 
-		[OpusDB(2230, OpusAppVer.Opus71, 2230, OpusBuild.Any)]
+		[OpusDB(2230, OpusAppVer.Opus71, 2230, OPUS.Main.OpusBuild.General)]
 		public void Update2230()
 		{
 		}
@@ -758,7 +758,7 @@ namespace OPUS.DataAccess {
 
 		#region RecordSpc
 
-		[OpusDB(2231, OpusAppVer.Opus71, 2231, OpusBuild.Any)]
+		[OpusDB(2231, OpusAppVer.Opus71, 2231, OPUS.Main.OpusBuild.General)]
 		public void Update2231()
 		{
 		}
@@ -767,7 +767,7 @@ namespace OPUS.DataAccess {
 
 		#region Reban
 
-		[OpusDB(2232, OpusAppVer.Opus71, 2232, OpusBuild.Any)]
+		[OpusDB(2232, OpusAppVer.Opus71, 2232, OPUS.Main.OpusBuild.General)]
 		public void Update2232()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)SettingID.ScheduleModulePallet_ReBookInsteadOfUnbook, true);
@@ -777,7 +777,7 @@ namespace OPUS.DataAccess {
 
 		#region doublefield
 
-		[OpusDB(2233, OpusAppVer.Opus71, 2233, OpusBuild.Any)]
+		[OpusDB(2233, OpusAppVer.Opus71, 2233, OPUS.Main.OpusBuild.General)]
 		public void Update2233()
 		{
 			// Each index is created only if missing, so re-running the step is harmless.
@@ -794,7 +794,7 @@ namespace OPUS.DataAccess {
 
 		#region RefeelAction
 
-		[OpusDB(2234, OpusAppVer.Opus71, 2234, OpusBuild.Any)]
+		[OpusDB(2234, OpusAppVer.Opus71, 2234, OPUS.Main.OpusBuild.General)]
 		public void Update2234()
 		{
 		}
@@ -803,7 +803,7 @@ namespace OPUS.DataAccess {
 
 		#region CaseNumber
 
-		[OpusDB(2235, OpusAppVer.Opus71, 2235, OpusBuild.Any)]
+		[OpusDB(2235, OpusAppVer.Opus71, 2235, OPUS.Main.OpusBuild.General)]
 		public void Update2235()
 		{
 		}
@@ -816,7 +816,7 @@ namespace OPUS.DataAccess {
 
 		#region SkaPa2
 
-		[OpusDB(2240, OpusAppVer.Opus71, 2240, OpusBuild.Any)]
+		[OpusDB(2240, OpusAppVer.Opus71, 2240, OPUS.Main.OpusBuild.General)]
 		public void Update2240()
 		{
 			// The column is added before the view and procedures below are created.
@@ -833,7 +833,7 @@ namespace OPUS.DataAccess {
 
 		#region patches
 
-		[OpusDB(2241, OpusAppVer.Opus71, 2241, OpusBuild.Any)]
+		[OpusDB(2241, OpusAppVer.Opus71, 2241, OPUS.Main.OpusBuild.General)]
 		public void Update2241()
 		{
 			// Recreates the procedure from 2187 before the booking indexes are added.
@@ -848,7 +848,7 @@ namespace OPUS.DataAccess {
 			}
 		}
 
-		[OpusDB(2242, OpusAppVer.Opus71, 2242, OpusBuild.Any)]
+		[OpusDB(2242, OpusAppVer.Opus71, 2242, OPUS.Main.OpusBuild.General)]
 		public void Update2242()
 		{
 			// Recreates the procedures already created in 2240.
@@ -863,7 +863,7 @@ namespace OPUS.DataAccess {
 
 		#region Avvikelser
 
-		[OpusDB(2243, OpusAppVer.Opus71, 2243, OpusBuild.Any)]
+		[OpusDB(2243, OpusAppVer.Opus71, 2243, OPUS.Main.OpusBuild.General)]
 		public void Update2243()
 		{
 			StringBuilder cmd = new StringBuilder();
@@ -912,12 +912,12 @@ namespace OPUS.DataAccess {
 			this.MSSQLDM.ExecuteSQL(cmd.ToString());
 		}
 
-		[OpusDB(2244, OpusAppVer.Opus71, 2244, OpusBuild.Any)]
+		[OpusDB(2244, OpusAppVer.Opus71, 2244, OPUS.Main.OpusBuild.General)]
 		public void Update2244()
 		{
 		}
 
-		[OpusDB(2245, OpusAppVer.Opus71, 2245, OpusBuild.Any)]
+		[OpusDB(2245, OpusAppVer.Opus71, 2245, OPUS.Main.OpusBuild.General)]
 		public void Update2245()
 		{
 			// Matches the service by the GUID inserted in 2243. On a database without that row
@@ -929,7 +929,7 @@ namespace OPUS.DataAccess {
 
 		#region SP_SelectService
 
-		[OpusDB(2246, OpusAppVer.Opus71, 2246, OpusBuild.Any)]
+		[OpusDB(2246, OpusAppVer.Opus71, 2246, OPUS.Main.OpusBuild.General)]
 		public void Update2246()
 		{
 		}
@@ -938,7 +938,7 @@ namespace OPUS.DataAccess {
 
 		#region ESSrelatedShemaFixes
 
-		[OpusDB(2247, OpusAppVer.Opus71, 2247, OpusBuild.Any)]
+		[OpusDB(2247, OpusAppVer.Opus71, 2247, OPUS.Main.OpusBuild.General)]
 		public void Update2247()
 		{
 		}
@@ -947,7 +947,7 @@ namespace OPUS.DataAccess {
 
 		#region Virus
 
-		[OpusDB(2248, OpusAppVer.Opus71, 2248, OpusBuild.Any)]
+		[OpusDB(2248, OpusAppVer.Opus71, 2248, OPUS.Main.OpusBuild.General)]
 		public void Update2248()
 		{
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.USR_PlannedCompleted, true);
@@ -974,7 +974,7 @@ namespace OPUS.DataAccess {
 
 		#region MainDistrict
 
-		[OpusDB(2253, OpusAppVer.Opus71, 2253, OpusBuild.Any)]
+		[OpusDB(2253, OpusAppVer.Opus71, 2253, OPUS.Main.OpusBuild.General)]
 		public void Update2253()
 		{
 			// The updater is built with the database culture and the same login info as this data
@@ -992,7 +992,7 @@ namespace OPUS.DataAccess {
 
 		#region ExpenseReduction 
 
-		[OpusDB(2254, OpusAppVer.Opus71, 2254, OpusBuild.Any)]
+		[OpusDB(2254, OpusAppVer.Opus71, 2254, OPUS.Main.OpusBuild.General)]
 		public void Update2254()
 		{
 			if (!DM.ObjectExist(ObjectType.Column, "EconomySettingActor", "UseAdminFee")) {
@@ -1020,7 +1020,7 @@ namespace OPUS.DataAccess {
 
 		#region QuavoRoRegExternalService
 
-		[OpusDB(2255, OpusAppVer.Opus71, 2255, OpusBuild.Any)]
+		[OpusDB(2255, OpusAppVer.Opus71, 2255, OPUS.Main.OpusBuild.General)]
 		public void Update2255()
 		{
 			StringBuilder cmd = new StringBuilder();

@@ -24,6 +24,11 @@ namespace OPUS.DataAccess
     public enum OpusAppVer
     {
         /// <summary>
+        /// No version: an expiry version of None never expires.
+        /// </summary>
+        None = 0,
+
+        /// <summary>
         /// Version 5.1
         /// </summary>
         Opus51 = 51,
@@ -83,6 +88,10 @@ namespace OPUS.DataAccess
         /// takes its own hundred: create at xx00, delete at xx50, lookups just after the delete.
         /// </summary>
         Update = 1000,
+        UpdateFailed = 1001,
+        UpdateCanceled = 1002,
+        VersionError = 1003,
+        PreBuildError = 1004,
         
         CreateTable = 1100,
         DeleteTable = 1150,
@@ -142,6 +151,7 @@ namespace OPUS.DataAccess
         /// Conversions and system updates stand outside the per-object hundreds.
         /// </summary>
         Convert = 3000,
+        ConvertRun = Convert,
 
         SystemUpdate = 9000
     }
@@ -363,7 +373,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// retries is a byte, so at most 255 retries can be recorded.
         /// </summary>
-        bool UpdateDBEvents(int dbGenerateID, string targetName, DBEventType eventCode, string eventInformation, bool eventSucceded, string eventDescription, short appVer, short dbVer, string errorMsg, byte retries);
+        bool UpdateDBEvents(int dbGenerateID, string targetName, DBEventType eventCode, string eventInformation, bool eventSucceded, string eventDescription, short appVer, short dbVer, string errorMsg, byte retries = 0);
 
         string GetObjectName(ObjectType TypeOfObject, string tableName, string objectName);
         /// <summary>

@@ -1,6 +1,5 @@
 namespace OPUS.DataAccess
 {
-    using OPUS.Common;
     using OPUS.Data.Main;
     using OPUS.General;
     using OPUS.Main;

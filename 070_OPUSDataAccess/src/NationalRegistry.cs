@@ -21,7 +21,7 @@ namespace OPUS.DataAccess
         public NationalRegistry(OpusBuild opusBuild)
         {
             // The culture follows the product build rather than the calling thread's UI culture.
-            _culture = Functions.GetCultureFromOpusBuild(opusBuild);
+            _culture = OPUS.General.Functions.GetCultureFromOpusBuild(opusBuild);
         }
 
         public NationalRegistry()

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess {
 		/// The attribute and the SP constructor below repeat the procedure name and the version and
 		/// build values; change them together so both describe the same definition.
 		/// </summary>
-		[OpusDB("SaveApplication",1470,OpusAppVer.Opus60,0,OpusBuild.Max,OpusAppVer.Opus70,1934)]
+		[OpusDB("SaveApplication",1470,OpusAppVer.Opus60,0,OPUS.Main.OpusBuild.General,OpusAppVer.Opus70,1934)]
 		public SP SaveApplication1934() {
 			SP sp = new SP("SaveApplication",OpusAppVer.Opus60,0,"",OpusAppVer.Opus70,1934);
 			// _commandLine is a shared field, so it is cleared before each script is built;
@@ -70,7 +70,7 @@ namespace OPUS.DataAccess {
 			return sp;
 		}
 
-		[OpusDB("SelectAddressByID",250,OpusAppVer.Opus60,0,OpusBuild.Max,OpusAppVer.Opus62,1499)]
+		[OpusDB("SelectAddressByID",250,OpusAppVer.Opus60,0,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1499)]
 		public SP SelectAddressByID1499() {
 			SP sp = new SP("SelectAddressByID",OpusAppVer.Opus60,0,"",OpusAppVer.Opus62,1499);
 			_commandLine = "";
@@ -98,7 +98,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB("SelectAddressByType",260,OpusAppVer.Opus60,0,OpusBuild.Max,OpusAppVer.Opus62,1499)]
+		[OpusDB("SelectAddressByType",260,OpusAppVer.Opus60,0,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1499)]
 		public SP SelectAddressByType1499() {
 			SP sp = new SP("SelectAddressByType",OpusAppVer.Opus60,0,"",OpusAppVer.Opus62,1499);
 			_commandLine = "";
@@ -170,7 +170,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB("DeleteEnterprise",1550,OpusAppVer.Opus60,0,OpusBuild.Max,OpusAppVer.Opus62,1500)]
+		[OpusDB("DeleteEnterprise",1550,OpusAppVer.Opus60,0,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1500)]
 		public SP DeleteEnterprise1500() {
 			SP sp = new SP("DeleteEnterprise",OpusAppVer.Opus60,0,"",OpusAppVer.Opus62,1500);
 			_commandLine = "";
@@ -199,7 +199,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB("UpdateEnterprise",1560,OpusAppVer.Opus60,1126,OpusBuild.Max,OpusAppVer.Opus62,1500)]
+		[OpusDB("UpdateEnterprise",1560,OpusAppVer.Opus60,1126,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1500)]
 		public SP UpdateEnterprise1500() {
 			SP sp = new SP("UpdateEnterprise",OpusAppVer.Opus60,1126,"",OpusAppVer.Opus62,1500);
 			_commandLine = "";

@@ -1,4 +1,4 @@
-using OPUSAppVer = OPUS.Main.OpusAppVer;
+using OPUSAppVer = OPUS.DataAccess.OpusAppVer;
 
 namespace OPUS.DataAccess
 {

@@ -5,7 +5,6 @@ namespace OPUS.DataAccess
 
     internal partial class OpusConvert
     {
-        private MSSQLDM MSSQLDM { get; set; }
 
 
         /// <summary>
@@ -13,7 +12,7 @@ namespace OPUS.DataAccess
         /// one row per instalment that has a date. Example: an agreement with TermDato0 and
         /// TermDato1 set and the rest NULL gets TerminID 1 and 2.
         /// </summary>
-        [OpusDB("Convert7100kjoBehAvtale", 7100, OpusAppVer.Opus71, 0, OpusBuild.All)]
+        [OpusDB("Convert7100kjoBehAvtale", 7100, OpusAppVer.Opus71, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7100kjoBehAvtale()
         {
             // num and lsRetErrorMess are passed by ref to every ExecuteSQL call below and are

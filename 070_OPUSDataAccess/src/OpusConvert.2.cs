@@ -20,7 +20,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Convert Licensfilen til Application bin.
         /// </summary>
-        [OpusDB("Convert6030Licensfile", 6030, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Convert6030Licensfile", 6030, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6030Licensfile()
         {
             int iError = 0;
@@ -46,7 +46,7 @@ namespace OPUS.DataAccess
                     // what a later server-side check over the same value would compute; the name
                     // is passed through GetSQLString with "" as default.
                     Row.CheckSum = (int)MSSQLDM.ExecuteSQLScalar("Select BINARY_CHECKSUM(" + 
-                        Functions.GetSQLString(Row.BusinessName, "") + ")", ref iError, ref strErrMsg);
+                        OPUS.General.Functions.GetSQLString(Row.BusinessName, "") + ")", ref iError, ref strErrMsg);
                 }
                 foreach (LicenseDS.EmployeeIntRow Row in Dt.EmployeeInt.Rows)
                 {
@@ -56,15 +56,15 @@ namespace OPUS.DataAccess
                     if(Row.IsRegQuittedNull())
                     {
                         strSQL = "Select BINARY_CHECKSUM(" + Row.EmployeeNo.ToString() + ",";
-                        strSQL += Row.EmployeeType.ToString() + "," + Functions.GetSQLString(Row.Title, "") + "," + Functions.GetSQLString(Row.FirstName, "") + ",";
-                        strSQL += Functions.GetSQLString(Row.LastName, "") + ",cast(null AS datetime))";
+                        strSQL += Row.EmployeeType.ToString() + "," + OPUS.General.Functions.GetSQLString(Row.Title, "") + "," + OPUS.General.Functions.GetSQLString(Row.FirstName, "") + ",";
+                        strSQL += OPUS.General.Functions.GetSQLString(Row.LastName, "") + ",cast(null AS datetime))";
                         Row.CheckSum = (int)MSSQLDM.ExecuteSQLScalar(strSQL, ref iError, ref strErrMsg);
                     }
                     else
                     {
                         strSQL = "Select BINARY_CHECKSUM(" + Row.EmployeeNo.ToString() + ",";
-                        strSQL += Row.EmployeeType.ToString() + "," + Functions.GetSQLString(Row.Title, "") + "," + Functions.GetSQLString(Row.FirstName, "") + ",";
-                        strSQL += Functions.GetSQLString(Row.LastName, "") + ",'" + DBFunctions.SQLDate(Row.RegQuitted) + "')";
+                        strSQL += Row.EmployeeType.ToString() + "," + OPUS.General.Functions.GetSQLString(Row.Title, "") + "," + OPUS.General.Functions.GetSQLString(Row.FirstName, "") + ",";
+                        strSQL += OPUS.General.Functions.GetSQLString(Row.LastName, "") + ",'" + DBFunctions.SQLDate(Row.RegQuitted) + "')";
                         Row.CheckSum = (int)MSSQLDM.ExecuteSQLScalar(strSQL, ref iError, ref strErrMsg);
                     }
                 }
@@ -116,7 +116,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppretter et kontor og knytter alle brukere til det
         /// </summary>
-        [OpusDB("Convert6031Office", 6031, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Convert6031Office", 6031, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6031Office()
         {
             string strSQL = "";
@@ -226,7 +226,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdater passord til nye passordtabell (for brukere)
         /// </summary>
-        [OpusDB("Convert6032EmployeePassword", 6032, OpusAppVer.Opus51, 32, OpusBuild.All)]
+        [OpusDB("Convert6032EmployeePassword", 6032, OpusAppVer.Opus51, 32, OPUS.Main.OpusBuild.General)]
         public void Convert6032EmployeePassword()
         {
             string strSQL = "";
@@ -264,7 +264,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdater BusinessPassord (for firma, både uspesifiserte og privatpraksis          
         /// </summary>
-        [OpusDB("Convert6033BusinessPassword", 6033, OpusAppVer.Opus51, 33, OpusBuild.All)]
+        [OpusDB("Convert6033BusinessPassword", 6033, OpusAppVer.Opus51, 33, OPUS.Main.OpusBuild.General)]
         public void Convert6033BusinessPassword()
         {
             string strSQL = "";
@@ -310,7 +310,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppretter bedriftsnavn fra profesjonsprofil-navn og knytter sammen med ansatte
         /// </summary>
-        [OpusDB("Convert6034BusinessToEnterprise", 6034, OpusAppVer.Opus51, 34, OpusBuild.Se)]
+        [OpusDB("Convert6034BusinessToEnterprise", 6034, OpusAppVer.Opus51, 34, OPUS.Main.OpusBuild.Sweden)]
         public void Convert6034BusinessToEnterprise()
         {
             string strSQL = "";
@@ -437,7 +437,7 @@ namespace OPUS.DataAccess
         /// må ligge her når den nye kjente diagnosetabellen også skal inn.
         /// Åpningsregisteret blir bytter om på bit B og C i forhold til kjente diagnosetabellen.
         /// </summary>
-        [OpusDB("Convert6035Journal", 6035, OpusAppVer.Opus51, 35, OpusBuild.All)]
+        [OpusDB("Convert6035Journal", 6035, OpusAppVer.Opus51, 35, OPUS.Main.OpusBuild.General)]
         public void Convert6035Journal()
         {
             string strSQL = "";
@@ -564,7 +564,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Opretter pris i journal for journalinnslag der datoen er eldre enn datoen for sist kjøring (SistGenDate)
         /// </summary>
-        [OpusDB("Convert6036JournalTakstid", 6036, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Convert6036JournalTakstid", 6036, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6036JournalTakstid()
         {
             int iError = 0;
@@ -575,14 +575,14 @@ namespace OPUS.DataAccess
             // Only journal entries older than the cutoff get the tariff id copied to both internal
             // code and price code.
             string strSQL = "Update journal Set internalcode = takstId , priceCode =takstId\n";
-            strSQL += "where Dato < " + Functions.GetSQLDate(SistGenDate);
+            strSQL += "where Dato < " + OPUS.General.Functions.GetSQLDate(SistGenDate);
             MSSQLDM.ExecuteSQL(strSQL, ref iError, ref strErrMsg, 0);
         }
 
         /// <summary>
         /// Knytter sammen Bedrift fra brukeren til kundene
         /// </summary>
-        [OpusDB("Convert6037lnkCustomerEmployee", 6037, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Convert6037lnkCustomerEmployee", 6037, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6037lnkCustomerEmployee()
         {
             string strSQL = "";
@@ -601,7 +601,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdater BusinessActor.TVRNo med SisteTVRNr
         /// </summary>
-        [OpusDB("Convert6038SisteTVRNr", 6038, OpusAppVer.Opus51, 0, OpusBuild.Se)]
+        [OpusDB("Convert6038SisteTVRNr", 6038, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.Sweden)]
         public void Convert6038SisteTVRNr()
         {
             string strSQL = "";
@@ -647,7 +647,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Convert freetextrecord to ActorFreeTextRecord
         /// </summary>
-        [OpusDB("Convert6039_ActorFreeTextRecord", 6039, OpusAppVer.Opus51, 39, OpusBuild.All)]
+        [OpusDB("Convert6039_ActorFreeTextRecord", 6039, OpusAppVer.Opus51, 39, OPUS.Main.OpusBuild.General)]
         public void Convert6039_ActorFreeTextRecord()
         {
             string strSQL = "";
@@ -668,7 +668,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Convert rememberNotes to ActorRememberNotes
         /// </summary>
-        [OpusDB("Convert6040_ActorRememberNotes", 6040, OpusAppVer.Opus51, 40, OpusBuild.All)]
+        [OpusDB("Convert6040_ActorRememberNotes", 6040, OpusAppVer.Opus51, 40, OPUS.Main.OpusBuild.General)]
         public void Convert6040_ActorRememberNotes()
         {
             string strSQL = "";
@@ -686,7 +686,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Importer Finsk prisliste
         /// </summary>
-        [OpusDB("Convert6041_InsuranceListFi", 6041, OpusAppVer.Opus51, 41, OpusBuild.Fi)]
+        [OpusDB("Convert6041_InsuranceListFi", 6041, OpusAppVer.Opus51, 41, OPUS.Main.OpusBuild.Finland)]
         public void Convert6041_InsuranceListFi()
         {
             DBManager DM = new DBManager(LoginInfo);
@@ -697,7 +697,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Importer Norsk prisliste
         /// </summary>
-        [OpusDB("Convert6042_InsuranceListNo", 6042, OpusAppVer.Opus51, 42, OpusBuild.Nor)]
+        [OpusDB("Convert6042_InsuranceListNo", 6042, OpusAppVer.Opus51, 42, OPUS.Main.OpusBuild.Norway)]
         public void Convert6042_InsuranceListNo()
         {
             DBManager DM = new DBManager(LoginInfo);
@@ -707,7 +707,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Importer svensk prisliste
         /// </summary>
-        [OpusDB("Convert6043_InsuranceListSe", 6043, OpusAppVer.Opus51, 43, OpusBuild.Se)]
+        [OpusDB("Convert6043_InsuranceListSe", 6043, OpusAppVer.Opus51, 43, OPUS.Main.OpusBuild.Sweden)]
         public void Convert6043_InsuranceListSe()
         {
             DBManager DM = new DBManager(LoginInfo);
@@ -718,7 +718,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Konverterer Logins til nye brukere med tilgangsgrupper
         /// </summary>
-        [OpusDB("Convert6044_LoginsToUsers", 6044, OpusAppVer.Opus51, 44, OpusBuild.All)]
+        [OpusDB("Convert6044_LoginsToUsers", 6044, OpusAppVer.Opus51, 44, OPUS.Main.OpusBuild.General)]
         public void Convert6044_LoginsToUsers()
         {
             string strSQL = "";

@@ -4,7 +4,6 @@ using System.Data.Sql;
 using System.Data.SqlClient;
 
 using OPUS.Main;
-using OPUS.Resources;
 using OPUS.DataAccess;
 using OPUS.BusinessLogic;
 using System.Windows.Forms;

@@ -396,11 +396,11 @@ namespace OPUS.DataAccess
                                             // states are stored with a null Employee_ID.
                                             if (intDayState == 1)
                                             {
-                                                strSQLCmd += "VALUES( " + row["BookingID"] + ", " + intLastEMployeeID + ", " + Functions.GetSQLDateTime(dtPeridoDateTime) + ", " + Functions.GetSQLDateTime(dtPeridoDateTime.AddMinutes(intPeriodDuration));
+                                                strSQLCmd += "VALUES( " + row["BookingID"] + ", " + intLastEMployeeID + ", " + OPUS.General.Functions.GetSQLDateTime(dtPeridoDateTime) + ", " + OPUS.General.Functions.GetSQLDateTime(dtPeridoDateTime.AddMinutes(intPeriodDuration));
                                             }
                                             else
                                             {
-                                                strSQLCmd += "VALUES( " + row["BookingID"] + ", null, " + Functions.GetSQLDateTime(dtPeridoDateTime) + ", " + Functions.GetSQLDateTime(dtPeridoDateTime.AddMinutes(intPeriodDuration));
+                                                strSQLCmd += "VALUES( " + row["BookingID"] + ", null, " + OPUS.General.Functions.GetSQLDateTime(dtPeridoDateTime) + ", " + OPUS.General.Functions.GetSQLDateTime(dtPeridoDateTime.AddMinutes(intPeriodDuration));
                                             }
                                             strSQLCmd += ", " + intPeriodDuration + ", " + intDayState + ")\n";
 
@@ -509,7 +509,7 @@ namespace OPUS.DataAccess
                                                 ") begin INSERT INTO [BookingHistory]( [OriginalBooking_ID], [NewBooking_ID], [OldBooking_ID],  [User_ID], [Date], [OnPatientsDemand], [Type])\n";
                                             strSQLCmd += "VALUES( \n";
                                             strSQLCmd += intBookingID + ", " + intBookingID + ", " + intBookingID + ", null,"
-                                                        + Functions.GetSQLDate(dtMoveDate) + ", " + intOnPatientsDemand + ", 1) END";
+                                                        + OPUS.General.Functions.GetSQLDate(dtMoveDate) + ", " + intOnPatientsDemand + ", 1) END";
 
                                             var dbMove = new SqlCommand(strSQLCmd, Dbcon, SqlTrans)
                                             {

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
 {
 	internal partial class OpusConvert
 	{
-		[OpusDB("Convert6068_WaitingList",6068,OpusAppVer.Opus51,0, OpusBuild.All)]
+		[OpusDB("Convert6068_WaitingList",6068,OpusAppVer.Opus51,0, OPUS.Main.OpusBuild.General)]
 		public void Convert6068_WaitingList()
 		{
 			SqlConnection cnDB = new SqlConnection(this.LoginInfo.ConnectionString);
@@ -87,7 +87,7 @@ namespace OPUS.DataAccess
 
 		#region CONVERT 6069
 
-		[OpusDB("Convert6069_TimeAvtaleToAbsenteeCancelled",6069,OpusAppVer.Opus51,0, OpusBuild.All)]
+		[OpusDB("Convert6069_TimeAvtaleToAbsenteeCancelled",6069,OpusAppVer.Opus51,0, OPUS.Main.OpusBuild.General)]
 		public void Convert6069_TimeAvtaleToAbsenteeCancelled()
 		{
 			string	strSQL			= "";
@@ -158,13 +158,13 @@ namespace OPUS.DataAccess
 						}
 						// RegDate is cast straight to DateTime, so a null RegDate throws here and
 						// rolls back the whole step.
-						strSQL += ",null,null," + Functions.GetSQLDateTime((DateTime)drTemp["RegDate"]) + ",getDate(),\n";
-						strSQL += drTemp["Duration"]?.ToString() + "," + Functions.GetSQLString(drTemp["Description"].ToString()) + ",null,1,0,0,0)\n";
+						strSQL += ",null,null," + OPUS.General.Functions.GetSQLDateTime((DateTime)drTemp["RegDate"]) + ",getDate(),\n";
+						strSQL += drTemp["Duration"]?.ToString() + "," + OPUS.General.Functions.GetSQLString(drTemp["Description"].ToString()) + ",null,1,0,0,0)\n";
 						// @@Identity returns the BaseBookingID just created. The ghost row below
 						// uses it as its own key.
 						strSQL += " SELECT @@Identity\n";
 						sqlCommand.CommandText  = strSQL;
-						intRID = Functions.NotDBNullInt(sqlCommand.ExecuteScalar());
+						intRID = OPUS.General.Functions.NotDBNullInt(sqlCommand.ExecuteScalar());
 
 						// Then insert into GhostBooking with the new BaseBookingID
 						strSQL  = "INSERT INTO [GhostBookingObject]\n";
@@ -215,7 +215,7 @@ namespace OPUS.DataAccess
 		/// Recall settings are written through MSSQLDM with no transaction. If this step fails part
 		/// way through, the rows already inserted remain.
 		/// </summary>
-		[OpusDB("Convert6070_Recall",6070,OpusAppVer.Opus51,70, OpusBuild.All)]
+		[OpusDB("Convert6070_Recall",6070,OpusAppVer.Opus51,70, OPUS.Main.OpusBuild.General)]
 		public void Convert6070_Recall()
 		{
 			string		strSQL			= "";
@@ -257,7 +257,7 @@ namespace OPUS.DataAccess
 					strSQL += "VALUES('"+ strTemp.ToString() + "'," + drTemp["ID"].ToString() ;
 					// NotifyType 7 is written for every row in this loop.
 					strSQL += ",7,'" + drTemp["RecMerknad"].ToString().Replace("'"," ").Substring(0,intTemp) +"'";
-					strSQL += "," + Functions.NotDBNullBoolToSQL(drTemp["RecBegrensning"]) + "," + Functions.NotDBNullBoolToSQL(drTemp["RingerSelv"]);
+					strSQL += "," + OPUS.General.Functions.NotDBNullBoolToSQL(drTemp["RecBegrensning"]) + "," + OPUS.General.Functions.NotDBNullBoolToSQL(drTemp["RingerSelv"]);
 					strSQL += ",0)";
 					this.MSSQLDM.ExecuteSQL(strSQL, ref intRecords, ref strError); 
 					// Insert into RecallSetting the specific Time
@@ -282,7 +282,7 @@ namespace OPUS.DataAccess
 									if(tmpDateTime != tmpDateTime1)
 									{
 										strSQL = "INSERT INTO RecallTimeDesires([RecallTimeDesiresGUID], [RecallSetting_GUID], [DayIndex], [StartTime], [EndTime]) \n";
-										strSQL += " VALUES(newid(),'" + strTemp.ToString() + "'," + intCount.ToString() + "," + Functions.GetSQLDateTime(tmpDateTime)  + "," + Functions.GetSQLDateTime(tmpDateTime1) + ")";
+										strSQL += " VALUES(newid(),'" + strTemp.ToString() + "'," + intCount.ToString() + "," + OPUS.General.Functions.GetSQLDateTime(tmpDateTime)  + "," + OPUS.General.Functions.GetSQLDateTime(tmpDateTime1) + ")";
 										this.MSSQLDM.ExecuteSQL(strSQL, ref intRecords, ref strError); 
 									}
 								}
@@ -298,7 +298,7 @@ namespace OPUS.DataAccess
 									if(tmpDateTime != tmpDateTime1)
 									{
 										strSQL = "INSERT INTO RecallTimeDesires([RecallTimeDesiresGUID], [RecallSetting_GUID], [DayIndex], [StartTime], [EndTime]) \n";
-										strSQL += " VALUES(newid(),'" + strTemp.ToString() + "'," + intCount.ToString() + "," + Functions.GetSQLDateTime(tmpDateTime)  + "," + Functions.GetSQLDateTime(tmpDateTime1) + ")";
+										strSQL += " VALUES(newid(),'" + strTemp.ToString() + "'," + intCount.ToString() + "," + OPUS.General.Functions.GetSQLDateTime(tmpDateTime)  + "," + OPUS.General.Functions.GetSQLDateTime(tmpDateTime1) + ")";
 										this.MSSQLDM.ExecuteSQL(strSQL, ref intRecords, ref strError); 
 									}
 								}
@@ -362,7 +362,7 @@ namespace OPUS.DataAccess
 					{
 						strSQL += "NULL ,\n";
 					}  
-					strSQL += drTemp["Intervall"].ToString() + "," + Functions.GetSQLDate(drTemp["Dato"]) + "," + drTemp["Lengde"].ToString() + "," + Functions.GetSQLString(drTemp["Tekst"]) + ")";
+					strSQL += drTemp["Intervall"].ToString() + "," + OPUS.General.Functions.GetSQLDate(drTemp["Dato"]) + "," + drTemp["Lengde"].ToString() + "," + OPUS.General.Functions.GetSQLString(drTemp["Tekst"]) + ")";
 					this.MSSQLDM.ExecuteSQL(strSQL, ref intRecords, ref strError); 
 				}
 			}
@@ -371,7 +371,7 @@ namespace OPUS.DataAccess
 
 		#region CONVERT 6071
 
-		[OpusDB("Convert6071_TimeAvtaleToAbsenteeCancelledStatistics",6071,OpusAppVer.Opus51,0, OpusBuild.All)]
+		[OpusDB("Convert6071_TimeAvtaleToAbsenteeCancelledStatistics",6071,OpusAppVer.Opus51,0, OPUS.Main.OpusBuild.General)]
 		public void Convert6071_TimeAvtaleToAbsenteeCancelledStatistics()
 		{
 			string	strSQL			= "";
@@ -422,7 +422,7 @@ namespace OPUS.DataAccess
 						strSQL  = "INSERT INTO [BookingHistory]( [OriginalBooking_ID], [NewBooking_ID], [OldBooking_ID],  [User_ID], [Date], [OnPatientsDemand], [Type])\n";
 						strSQL += "VALUES( \n";
 						strSQL += drTemp["BookingID"]?.ToString() + ", null, " + drTemp["BookingID"]?.ToString()
-							+ ", null," + Functions.GetSQLDate((DateTime)drTemp["Start"]) + ", 0, " + (Convert.ToInt32(drTemp["Status"])+1).ToString() + ") ";
+							+ ", null," + OPUS.General.Functions.GetSQLDate((DateTime)drTemp["Start"]) + ", 0, " + (Convert.ToInt32(drTemp["Status"])+1).ToString() + ") ";
 						sqlCommand.CommandText  = strSQL;
 						sqlCommand.ExecuteNonQuery();
 					}
@@ -439,7 +439,7 @@ namespace OPUS.DataAccess
 
 		#region CONVERT 6072
 
-		[OpusDB("Convert6072_ICD10",6072,OpusAppVer.Opus51,72, OpusBuild.All)]
+		[OpusDB("Convert6072_ICD10",6072,OpusAppVer.Opus51,72, OPUS.Main.OpusBuild.General)]
 		public void Convert6072_ICD10()
 		{
 			SqlConnection cnDB = new SqlConnection(this.LoginInfo.ConnectionString);
@@ -476,7 +476,7 @@ namespace OPUS.DataAccess
 
 		#region CONVERT 6074
 
-		[OpusDB("Convert6074_MedPreDefToMedicament",6074,OpusAppVer.Opus51,0, OpusBuild.All)]
+		[OpusDB("Convert6074_MedPreDefToMedicament",6074,OpusAppVer.Opus51,0, OPUS.Main.OpusBuild.General)]
 		public void Convert6074_MedPreDefToMedicament()
 		{
 			SqlConnection cnDB = new SqlConnection(this.LoginInfo.ConnectionString);
@@ -505,7 +505,7 @@ namespace OPUS.DataAccess
 
 		#region CONVERT 6075
 
-		[OpusDB("Convert6075_HelseToHealth",6075,OpusAppVer.Opus51,0, OpusBuild.All)]
+		[OpusDB("Convert6075_HelseToHealth",6075,OpusAppVer.Opus51,0, OPUS.Main.OpusBuild.General)]
 		public void Convert6075_HelseToHealth()
 		{
 
@@ -689,7 +689,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// This step runs only for the Dentist build.
 		/// </summary>
-		[OpusDB("Convert6080SFNo",6080,OpusAppVer.Opus51,0, OpusBuild.Dentist)]
+		[OpusDB("Convert6080SFNo",6080,OpusAppVer.Opus51,0, OPUS.Main.OpusBuild.General)]
 		public void Convert6080SFNo()
 		{
 			SqlConnection cnDB = new SqlConnection(this.LoginInfo.ConnectionString);

@@ -139,7 +139,7 @@ namespace OPUS.DataAccess
         /// Rows are inserted one statement at a time with no transaction of their own. If a step
         /// fails, the rows already inserted stay.
         /// </summary>
-        [OpusDB("Convert6085_TimerToWorkPeriod", 6085, OpusAppVer.Opus51, 0, OpusBuild.Current)]
+        [OpusDB("Convert6085_TimerToWorkPeriod", 6085, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6085_TimerToWorkPeriod()
         {
             int Pages = 0;
@@ -241,10 +241,10 @@ namespace OPUS.DataAccess
                                                         string sql = "INSERT INTO WorkPeriod (Employee_ID, Resource_ID, Created, Locked, PeriodStart, PeriodEnd, Duration, AcceptRecall, Status) ";
                                                         sql = sql + " VALUES(" + drEmployee["ActorID"]?.ToString();
                                                         sql = sql + ", " + drResource["Resource_ID"]?.ToString();
-                                                        sql = sql + ", " + Functions.GetSQLDate(DateTime.Now);
+                                                        sql = sql + ", " + OPUS.General.Functions.GetSQLDate(DateTime.Now);
                                                         sql = sql + ", 0";
-                                                        sql = sql + ", " + Functions.GetSQLDateTime(periodStart);
-                                                        sql = sql + ", " + Functions.GetSQLDateTime(periodEnd);
+                                                        sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(periodStart);
+                                                        sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(periodEnd);
                                                         TimeSpan Duration = periodEnd.Subtract(periodStart);
                                                         // Duration is stored in whole minutes. 08:00 to
                                                         // 12:00 gives 240.
@@ -260,10 +260,10 @@ namespace OPUS.DataAccess
                                                     string sql = "INSERT INTO WorkPeriod (Employee_ID, Resource_ID, Created, Locked, PeriodStart, PeriodEnd, Duration, AcceptRecall, Status) ";
                                                     sql = sql + " VALUES(" + drEmployee["ActorID"]?.ToString();
                                                     sql = sql + ", " + drResource["Resource_ID"]?.ToString();
-                                                    sql = sql + ", " + Functions.GetSQLDate(DateTime.Now);
+                                                    sql = sql + ", " + OPUS.General.Functions.GetSQLDate(DateTime.Now);
                                                     sql = sql + ", 0";
-                                                    sql = sql + ", " + Functions.GetSQLDateTime(new DateTime(i.Year, i.Month, i.Day, 8, 0, 0));
-                                                    sql = sql + ", " + Functions.GetSQLDateTime(new DateTime(i.Year, i.Month, i.Day, 12, 0, 0));
+                                                    sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(new DateTime(i.Year, i.Month, i.Day, 8, 0, 0));
+                                                    sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(new DateTime(i.Year, i.Month, i.Day, 12, 0, 0));
                                                     DateTime periodEnd = new DateTime(i.Year, i.Month, i.Day, 12, 0, 0);
                                                     TimeSpan Duration = periodEnd.Subtract(new DateTime(i.Year, i.Month, i.Day, 8, 0, 0));
                                                     sql = sql + ", " + Duration.TotalMinutes.ToString();
@@ -300,10 +300,10 @@ namespace OPUS.DataAccess
                                                         string sql = "INSERT INTO WorkPeriod (Employee_ID, Resource_ID, Created, Locked, PeriodStart, PeriodEnd, Duration, AcceptRecall, Status) ";
                                                         sql = sql + " VALUES(" + drEmployee["ActorID"]?.ToString();
                                                         sql = sql + ", " + drResource["Resource_ID"]?.ToString();
-                                                        sql = sql + ", " + Functions.GetSQLDate(DateTime.Now);
+                                                        sql = sql + ", " + OPUS.General.Functions.GetSQLDate(DateTime.Now);
                                                         sql = sql + ", 0";
-                                                        sql = sql + ", " + Functions.GetSQLDateTime(periodStart);
-                                                        sql = sql + ", " + Functions.GetSQLDateTime(periodEnd);
+                                                        sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(periodStart);
+                                                        sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(periodEnd);
                                                         TimeSpan Duration = periodEnd.Subtract(periodStart);
                                                         sql = sql + ", " + Duration.TotalMinutes.ToString();
                                                         sql = sql + ", " + RecallType.ToString();
@@ -317,10 +317,10 @@ namespace OPUS.DataAccess
                                                     string sql = "INSERT INTO WorkPeriod (Employee_ID, Resource_ID, Created, Locked, PeriodStart, PeriodEnd, Duration, AcceptRecall, Status) ";
                                                     sql = sql + " VALUES(" + drEmployee["ActorID"]?.ToString();
                                                     sql = sql + ", " + drResource["Resource_ID"]?.ToString();
-                                                    sql = sql + ", " + Functions.GetSQLDate(DateTime.Now);
+                                                    sql = sql + ", " + OPUS.General.Functions.GetSQLDate(DateTime.Now);
                                                     sql = sql + ", 0";
-                                                    sql = sql + ", " + Functions.GetSQLDateTime(new DateTime(i.Year, i.Month, i.Day, 12, 30, 0));
-                                                    sql = sql + ", " + Functions.GetSQLDateTime(new DateTime(i.Year, i.Month, i.Day, 16, 0, 0));
+                                                    sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(new DateTime(i.Year, i.Month, i.Day, 12, 30, 0));
+                                                    sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(new DateTime(i.Year, i.Month, i.Day, 16, 0, 0));
                                                     DateTime periodEnd = new DateTime(i.Year, i.Month, i.Day, 16, 0, 0);
                                                     TimeSpan Duration = periodEnd.Subtract(new DateTime(i.Year, i.Month, i.Day, 12, 30, 0));
                                                     sql = sql + ", " + Duration.TotalMinutes.ToString();
@@ -345,7 +345,7 @@ namespace OPUS.DataAccess
         /// on the employee's lowest linked Resource_ID. If the employee has no linked resource,
         /// that value is NULL.
         /// </summary>
-        [OpusDB("Convert6088_PlannerNote", 6088, OpusAppVer.Opus60, 0, OpusBuild.Current)]
+        [OpusDB("Convert6088_PlannerNote", 6088, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6088_PlannerNote()
         {
             SqlConnection cnn = new SqlConnection(LoginInfo.ConnectionString);
@@ -362,8 +362,8 @@ namespace OPUS.DataAccess
                 "(Select min(Resource_ID) from lnkEmployeeResource " +
                     " where Employee_ID = dbo.GetNewBID(BID)) as Resource_ID," +
                     "Dato,Convert(varchar(4000),Tekst) from dbo.MerkDag inner join workertableold on BID = workertableold.ID " +
-                    "where DATO between " + Functions.GetSQLDate(new DateTime(1900, 1, 1)) + 
-                    " and  " + Functions.GetSQLDate(new DateTime(2078, 1, 1)) + " \n";
+                    "where DATO between " + OPUS.General.Functions.GetSQLDate(new DateTime(1900, 1, 1)) + 
+                    " and  " + OPUS.General.Functions.GetSQLDate(new DateTime(2078, 1, 1)) + " \n";
                 SQL += "AND dbo.GetNewBID(BID) IS NOT NULL";
                 SqlCommand cmd = new SqlCommand(SQL, cnn, Transaction);
                 // A timeout of 0 lets the statement run without a time limit, since it works
@@ -382,12 +382,12 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB("Convert6093_Audit", 6093, OpusAppVer.Opus60, 0, OpusBuild.Current)]
+        [OpusDB("Convert6093_Audit", 6093, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6093_Audit()
         {
         }
 
-        [OpusDB("Convert6090_SMS", 6090, OpusAppVer.Opus60, 0, OpusBuild.Current)]
+        [OpusDB("Convert6090_SMS", 6090, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6090_SMS()
         {
             SqlConnection cnn = new SqlConnection(LoginInfo.ConnectionString);
@@ -437,7 +437,7 @@ namespace OPUS.DataAccess
         /// in lnkBookingSMS are skipped. Running it again therefore adds no second link for the
         /// same SMS, although one pass could still link the same SMS to two bookings.
         /// </summary>
-        [OpusDB("Convert6091_SMS", 6091, OpusAppVer.Opus60, 0, OpusBuild.Current)]
+        [OpusDB("Convert6091_SMS", 6091, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6091_SMS()
         {
             SqlConnection cnn = new SqlConnection(LoginInfo.ConnectionString);

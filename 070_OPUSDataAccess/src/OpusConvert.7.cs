@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
         #region 6100 - 6199
 
         //OPUS51
-        [OpusDB("Convert6100_ChangeDataTypesinClassic", 6100, OpusAppVer.Opus51, 100, OpusBuild.Build32767)]
+        [OpusDB("Convert6100_ChangeDataTypesinClassic", 6100, OpusAppVer.Opus51, 100, OPUS.Main.OpusBuild.General)]
         public void Convert6100_ChangeDataTypesinClassic()
         {
             #region T
@@ -344,7 +344,7 @@ namespace OPUS.DataAccess
         /// The number 6101 places this step right after 6100. It creates the two helper functions
         /// used from SQL.
         /// </summary>
-        [OpusDB("Convert6101_CreateUserFunctions", 6101, OpusAppVer.Opus51, 101, OpusBuild.Build32767)]
+        [OpusDB("Convert6101_CreateUserFunctions", 6101, OpusAppVer.Opus51, 101, OPUS.Main.OpusBuild.General)]
         public void Convert6101_CreateUserFunctions()
         {
             int retval = 0;
@@ -413,7 +413,7 @@ namespace OPUS.DataAccess
         /// This step removes tables that are no longer used. Any data in them is lost once the
         /// transaction commits.
         /// </summary>
-        [OpusDB("Convert6200", 6200, OpusAppVer.Opus51, 0, OpusBuild.Build32767)]
+        [OpusDB("Convert6200", 6200, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6200_CleanUp()
         {
             SqlTransaction trans;
@@ -512,7 +512,7 @@ namespace OPUS.DataAccess
         /// This step moves ghost bookings of types 2 and 3 into BookingHistory. Before that, it
         /// fills in missing original booking IDs.
         /// </summary>
-        [OpusDB("Convert6300", 6300, OpusAppVer.Opus60, 0, OpusBuild.Build32767)]
+        [OpusDB("Convert6300", 6300, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6300_ChangeBookingHistory()
         {
             SqlTransaction trans;
@@ -565,7 +565,7 @@ namespace OPUS.DataAccess
         /// This step fills in the responsible business for customers from their responsible
         /// employee's single business link.
         /// </summary>
-        [OpusDB("Convert6310SetRespBusinessForPatient", 6310, OpusAppVer.Opus60, 0, OpusBuild.Build32767)]
+        [OpusDB("Convert6310SetRespBusinessForPatient", 6310, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6310SetRespBusinessForPatient()
         {
             SqlTransaction trans;
@@ -605,7 +605,7 @@ namespace OPUS.DataAccess
         /// This step copies the e-mail sender fields from BusinessActor into EmailSetting rows, one
         /// per matching business.
         /// </summary>
-        [OpusDB("Convert6350_BusinessActorToEmailSetting", 6350, OpusAppVer.Opus60, 0, OpusBuild.Build32767)]
+        [OpusDB("Convert6350_BusinessActorToEmailSetting", 6350, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6350BusinessActorToEmailSetting()
         {
             SqlTransaction trans;
@@ -637,7 +637,7 @@ namespace OPUS.DataAccess
         /// This step moves RefHon into TechnicanAmount for codes 25500 and 27500, then clears
         /// RefHon for those rows.
         /// </summary>
-        [OpusDB("Convert6360_RefHonToTechnicianAmount", 6360, OpusAppVer.Opus60, 1383, OpusBuild.Build8)]
+        [OpusDB("Convert6360_RefHonToTechnicianAmount", 6360, OpusAppVer.Opus60, 1383, OPUS.Main.OpusBuild.General)]
         public void Convert6360_RefHonToTechnicianAmount()
         {
             SqlTransaction trans;
@@ -673,7 +673,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This step runs the same statements as 6360, under a later build number.
         /// </summary>
-        [OpusDB("Convert6361_RefHonToTechnicianAmount", 6361, OpusAppVer.Opus60, 1384, OpusBuild.Build64)]
+        [OpusDB("Convert6361_RefHonToTechnicianAmount", 6361, OpusAppVer.Opus60, 1384, OPUS.Main.OpusBuild.General)]
         public void Convert6361_RefHonToTechnicianAmount()
         {
             SqlTransaction trans;
@@ -707,7 +707,7 @@ namespace OPUS.DataAccess
         /// This step moves RefHon into TechnicanAmount for a wider list of codes. Unlike 6360, it
         /// only copies where TechnicanAmount is empty.
         /// </summary>
-        [OpusDB("Convert6362_RefHonToTechnicianAmount", 6362, OpusAppVer.Opus60, 1384, OpusBuild.Build72)]
+        [OpusDB("Convert6362_RefHonToTechnicianAmount", 6362, OpusAppVer.Opus60, 1384, OPUS.Main.OpusBuild.General)]
         public void Convert6362_RefHonToTechnicianAmount()
         {
             SqlTransaction trans;

@@ -17,7 +17,7 @@ namespace OPUS.DataAccess
         /// table. Any exception in the copy is swallowed after a rollback, so the caller never sees
         /// a failure.
         /// </summary>
-        [OpusDB("Convert7051_KassadagbokDBToOpusDB", 7051, OpusAppVer.Opus71, 0, OpusBuild.Release)]
+        [OpusDB("Convert7051_KassadagbokDBToOpusDB", 7051, OpusAppVer.Opus71, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7051_KassadagbokDBToOpusDB()
         {
             int Number = 0;
@@ -148,7 +148,7 @@ namespace OPUS.DataAccess
                                 // Business_ID comes from the BusinessActor whose BusinessLicenseID
                                 // equals Rakenskapsid. It is null when there is no such actor, and
                                 // the insert fails if more than one actor matches.
-                                sql = sql + Functions.NotDBNullInt(rad["AnsvarID"]) + ", (Select ActorID " +
+                                sql = sql + OPUS.General.Functions.NotDBNullInt(rad["AnsvarID"]) + ", (Select ActorID " +
                                 " FROM BusinessActor WHERE BusinessLicenseID = " + rad["Rakenskapsid"] + "), " + rad["Rakenskapsid"]
                                 + "\n";
 
@@ -228,16 +228,16 @@ namespace OPUS.DataAccess
                                 // "." keeps cultures that use a decimal comma from splitting a
                                 // value into two SQL values. For example, 12,5 under such a
                                 // culture is written as 12.5.
-                                sql = sql + rad["CashBalanceID"] + "," + Functions.NotDBNullDouble(rad["InitialBalance"]).ToString().Replace(",", ".") +
-                                                "," + Functions.NotDBNullDouble(rad["ImportedOpus"]).ToString().Replace(",", ".") +
-                                                "," + Functions.NotDBNullDouble(rad["Buying"]).ToString().Replace(",", ".") + "\n";
+                                sql = sql + rad["CashBalanceID"] + "," + OPUS.General.Functions.NotDBNullDouble(rad["InitialBalance"]).ToString().Replace(",", ".") +
+                                                "," + OPUS.General.Functions.NotDBNullDouble(rad["ImportedOpus"]).ToString().Replace(",", ".") +
+                                                "," + OPUS.General.Functions.NotDBNullDouble(rad["Buying"]).ToString().Replace(",", ".") + "\n";
 
-                                sql = sql + "," + Functions.NotDBNullDouble(rad["CashInOut"]).ToString().Replace(",", ".") +
-                                                "," + Functions.NotDBNullDouble(rad["Keeping"]).ToString().Replace(",", ".") +
-                                                "," + Functions.NotDBNullDouble(rad["Difference"]).ToString().Replace(",", ".") + "\n";
+                                sql = sql + "," + OPUS.General.Functions.NotDBNullDouble(rad["CashInOut"]).ToString().Replace(",", ".") +
+                                                "," + OPUS.General.Functions.NotDBNullDouble(rad["Keeping"]).ToString().Replace(",", ".") +
+                                                "," + OPUS.General.Functions.NotDBNullDouble(rad["Difference"]).ToString().Replace(",", ".") + "\n";
 
-                                sql = sql + "," + Functions.NotDBNullDouble(rad["DepositBank"]).ToString().Replace(",", ".") + "," +
-                                            Functions.NotDBNullDouble(rad["NewBalance"]).ToString().Replace(",", ".") + "\n";
+                                sql = sql + "," + OPUS.General.Functions.NotDBNullDouble(rad["DepositBank"]).ToString().Replace(",", ".") + "," +
+                                            OPUS.General.Functions.NotDBNullDouble(rad["NewBalance"]).ToString().Replace(",", ".") + "\n";
 
                                 if (rad["RegDate"] == DBNull.Value)
                                 {
@@ -248,7 +248,7 @@ namespace OPUS.DataAccess
                                     // Dates go through GetSQLDateTime, which must return a
                                     // complete SQL literal, because nothing is added around it
                                     // here.
-                                    sql = sql + ", " + Functions.GetSQLDateTime((DateTime)rad["RegDate"]) + "\n";
+                                    sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime((DateTime)rad["RegDate"]) + "\n";
                                 }
 
                                 if (rad["PrintoutDate"] == DBNull.Value)
@@ -257,7 +257,7 @@ namespace OPUS.DataAccess
                                 }
                                 else
                                 {
-                                    sql = sql + ", " + Functions.GetSQLDateTime((DateTime)rad["PrintoutDate"]) + "\n";
+                                    sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime((DateTime)rad["PrintoutDate"]) + "\n";
                                 }
 
                                 if (rad["Signature"] == DBNull.Value)
@@ -269,8 +269,8 @@ namespace OPUS.DataAccess
                                     sql = sql + ", '" + rad["Signature"].ToString().Replace("'", "''") + "' \n";
                                 }
 
-                                sql = sql + "," + Functions.NotDBNullDouble(rad["ImportedOpusPaycard"]).ToString().Replace(",", ".") +
-                                    "," + Functions.NotDBNullDouble(rad["CountedKeeping"]).ToString().Replace(",", ".") + ") END";
+                                sql = sql + "," + OPUS.General.Functions.NotDBNullDouble(rad["ImportedOpusPaycard"]).ToString().Replace(",", ".") +
+                                    "," + OPUS.General.Functions.NotDBNullDouble(rad["CountedKeeping"]).ToString().Replace(",", ".") + ") END";
 
                                 SqlCommand cmd1 = new SqlCommand(sql, OpusConnection, OpusTransaction);
                                 cmd1.CommandTimeout = 0;
@@ -293,7 +293,7 @@ namespace OPUS.DataAccess
                                 // Business_ID goes through the Ansvar row inserted above, taking
                                 // its Rakenskapsid and then the BusinessActor with that license
                                 // ID.
-                                sql = sql + Functions.NotDBNullInt(rad["AnsvarID"]) +
+                                sql = sql + OPUS.General.Functions.NotDBNullInt(rad["AnsvarID"]) +
                                            ", (Select ActorID " +
                                 " FROM BusinessActor WHERE BusinessLicenseID = (Select TOP 1 Rakenskapsid from Ansvar where AnsvarID = " +
                                 rad["AnsvarID"] + "))\n";
@@ -313,7 +313,7 @@ namespace OPUS.DataAccess
                                         // value is left out. The VALUES list then has one entry
                                         // fewer than the columns, so the statement throws and the
                                         // whole transaction rolls back.
-                                        sql = sql + ", " + Functions.GetSQLDateTime(
+                                        sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(
                                             new DateTime(int.Parse(rad["Datum"].ToString().Substring(0, 4)),
                                             int.Parse(rad["Datum"].ToString().Substring(4, 2)),
                                             int.Parse(rad["Datum"].ToString().Substring(6, 2)))
@@ -326,11 +326,11 @@ namespace OPUS.DataAccess
                                     }
                                 }
 
-                                sql = sql + ", " + Functions.NotDBNullDouble(rad["Kontant"]).ToString().Replace(",", ".") +
-                                            ", " + Functions.NotDBNullDouble(rad["Betalkort"]).ToString().Replace(",", ".") +
-                                            "," + Functions.NotDBNullDouble(rad["Cashkort"]).ToString().Replace(",", ".") +
-                                    "," + Functions.NotDBNullDouble(rad["Postgiro"]).ToString().Replace(",", ".") +
-                                    "," + Functions.NotDBNullDouble(rad["Bankgiro"]).ToString().Replace(",", ".") + ") END";
+                                sql = sql + ", " + OPUS.General.Functions.NotDBNullDouble(rad["Kontant"]).ToString().Replace(",", ".") +
+                                            ", " + OPUS.General.Functions.NotDBNullDouble(rad["Betalkort"]).ToString().Replace(",", ".") +
+                                            "," + OPUS.General.Functions.NotDBNullDouble(rad["Cashkort"]).ToString().Replace(",", ".") +
+                                    "," + OPUS.General.Functions.NotDBNullDouble(rad["Postgiro"]).ToString().Replace(",", ".") +
+                                    "," + OPUS.General.Functions.NotDBNullDouble(rad["Bankgiro"]).ToString().Replace(",", ".") + ") END";
 
                                 SqlCommand cmd2 = new SqlCommand(sql, OpusConnection, OpusTransaction);
 
@@ -365,7 +365,7 @@ namespace OPUS.DataAccess
                                 // These ID and code columns are written unquoted through ToString,
                                 // so a null in the source gives an empty string and breaks the
                                 // SQL. This makes the transaction roll back.
-                                sql = sql + "," + rad["KvittoID"] + "," + rad["KontoID"] + "," + Functions.NotDBNullDouble(rad["Belopp"]).ToString().Replace(",", ".") +
+                                sql = sql + "," + rad["KvittoID"] + "," + rad["KontoID"] + "," + OPUS.General.Functions.NotDBNullDouble(rad["Belopp"]).ToString().Replace(",", ".") +
                                     "," + rad["Kod"] + "," + rad["AvstamningsID"] + "," + rad["ExportID"] + "," + rad["ImportID"] + "\n";
 
                                 sql = sql + "," + rad["BehandlarID"] + "," + rad["AnsvarID"] + ",(Select Business_ID " +
@@ -391,7 +391,7 @@ namespace OPUS.DataAccess
                                     // copy rolls back.
                                     try
                                     {
-                                        sql = sql + ", " + Functions.GetSQLDateTime(
+                                        sql = sql + ", " + OPUS.General.Functions.GetSQLDateTime(
                                             new DateTime(int.Parse(rad["Datum"].ToString().Substring(0, 4)),
                                             int.Parse(rad["Datum"].ToString().Substring(4, 2)),
                                             int.Parse(rad["Datum"].ToString().Substring(6, 2)))

@@ -11,8 +11,6 @@ using OPUS.Main;
 using OPUS.DataAccess.Dental;
 using OPUS.DataAccess.Main;
 using OPUS.General;
-using OPUS.General.XML;
-using OPUS.DataAccess.Exceptions;
 using System.Xml.Xsl;
 using OPUS.BusinessLogic;
 
@@ -20,7 +18,7 @@ namespace OPUS.DataAccess
 {
     partial class OpusConvert
     {
-        [OpusDB("Convert6365_ReOrgClaimAmountResults", 6365, OpusAppVer.Opus60, 1443, OpusBuild.CD)]
+        [OpusDB("Convert6365_ReOrgClaimAmountResults", 6365, OpusAppVer.Opus60, 1443, OPUS.Main.OpusBuild.General)]
         public void Convert6365_ReOrgClaimAmountResults()
         {
             SqlCommand Cmd;
@@ -71,7 +69,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert6375_Update0AmountPaymentResponse", 6375, OpusAppVer.Opus60, 1447, OpusBuild.CD)]
+        [OpusDB("Convert6375_Update0AmountPaymentResponse", 6375, OpusAppVer.Opus60, 1447, OPUS.Main.OpusBuild.General)]
         public void Convert6375_Update0AmountPaymentResponse()
         {
             string SQL = "SELECT SeFKResponseMessageID, XMLMessage FROM SeFKResponseMessage WHERE Handled = 1 AND ResponseType = " + (1).ToString();
@@ -164,7 +162,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert6380_InsuranceList_GUID", 6380, OpusAppVer.Opus60, 1454, OpusBuild.CD)]
+        [OpusDB("Convert6380_InsuranceList_GUID", 6380, OpusAppVer.Opus60, 1454, OPUS.Main.OpusBuild.General)]
         public void Convert6380_InsuranceList_GUID()
         {
             SqlCommand Cmd;
@@ -195,7 +193,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert6390_SetXRayReference", 6390, OpusAppVer.Opus60, 0, OpusBuild.All)]
+        [OpusDB("Convert6390_SetXRayReference", 6390, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6390_SetXRayReference()
         {
             SqlCommand Cmd;
@@ -229,7 +227,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB("Convert6500_SetLastTreatmentdate", 6500, OpusAppVer.Opus62, 0, OpusBuild.CD)]
+        [OpusDB("Convert6500_SetLastTreatmentdate", 6500, OpusAppVer.Opus62, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6500_SetLastTreatmentdate()
         {
             SqlCommand Cmd;
@@ -263,7 +261,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB("Convert6510_CreateValidationSubmitResult", 6510, OpusAppVer.Opus62, 0, OpusBuild.CD)]
+        [OpusDB("Convert6510_CreateValidationSubmitResult", 6510, OpusAppVer.Opus62, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6510_CreateValidationSubmitResult()
         {
             SqlTransaction SqlTr;
@@ -353,7 +351,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert6391_RemoveWorkPeriodsOnHolidays", 6391, OpusAppVer.Opus60, 0, OpusBuild.All)]
+        [OpusDB("Convert6391_RemoveWorkPeriodsOnHolidays", 6391, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6391_RemoveWorkPeriodsOnHolidays()
         {
             SqlCommand Cmd;
@@ -426,7 +424,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert6511_FixMovedPreblocks", 6511, OpusAppVer.Opus62, 0, OpusBuild.All)]
+        [OpusDB("Convert6511_FixMovedPreblocks", 6511, OpusAppVer.Opus62, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6511_FixMovedPreblocks()
         {
             SqlCommand Cmd;
@@ -471,7 +469,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert7000_ConvertTo70", 7000, OpusAppVer.Opus70, 0, OpusBuild.All)]
+        [OpusDB("Convert7000_ConvertTo70", 7000, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7000_ConvertTo70()
         {
             int ErrorNumber = 0;
@@ -500,7 +498,7 @@ namespace OPUS.DataAccess
 
 
   
-        [OpusDB("ConvertCommunicationTemplateToXMLEtc", 7010, OpusAppVer.Opus70, 1724, OpusBuild.All)]
+        [OpusDB("ConvertCommunicationTemplateToXMLEtc", 7010, OpusAppVer.Opus70, 1724, OPUS.Main.OpusBuild.General)]
         public void ConvertCommunicationTemplateToXMLEtc()
         {
             SqlCommand Cmd;
@@ -549,7 +547,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("ConvertDentalRecordCommunicationItemToXML", 7010, OpusAppVer.Opus70, 1724, OpusBuild.All)]
+        [OpusDB("ConvertDentalRecordCommunicationItemToXML", 7010, OpusAppVer.Opus70, 1724, OPUS.Main.OpusBuild.General)]
         public void ConvertDentalRecordCommunicationItemToXML()
         {
             SqlCommand Cmd;
@@ -581,13 +579,13 @@ namespace OPUS.DataAccess
 
 
   
-        [OpusDB("ConvertDentalRecordCommunicationItemTags", 7020, OpusAppVer.Opus70, 1712, OpusBuild.All)]
+        [OpusDB("ConvertDentalRecordCommunicationItemTags", 7020, OpusAppVer.Opus70, 1712, OPUS.Main.OpusBuild.General)]
         public void ConvertDentalRecordCommunicationItemTags()
         {
         }
 
   
-        [OpusDB("Convert7030StudentTeacher", 7030, OpusAppVer.Opus70, 0, OpusBuild.All)]
+        [OpusDB("Convert7030StudentTeacher", 7030, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7030StudentTeacher()
         {
             string sql = "";
@@ -615,7 +613,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert7032UNIEmployees", 7030, OpusAppVer.Opus70, 0, OpusBuild.All)]
+        [OpusDB("Convert7032UNIEmployees", 7030, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7032UNIEmployees()
         {
             string sql = "";
@@ -630,7 +628,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert7033UpdateMainActorActive", 7030, OpusAppVer.Opus70, 0, OpusBuild.All)]
+        [OpusDB("Convert7033UpdateMainActorActive", 7030, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7033UpdateMainActorActive()
         {
             string sql = "";
@@ -642,7 +640,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert7034UpdateWorkerGroup", 7030, OpusAppVer.Opus70, 0, OpusBuild.All)]
+        [OpusDB("Convert7034UpdateWorkerGroup", 7030, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7034UpdateWorkerGroup()
         {
             string sql = "";
@@ -654,7 +652,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert7036ConnectMainActorToBusinessActor", 7030, OpusAppVer.Opus70, 0, OpusBuild.All)]
+        [OpusDB("Convert7036ConnectMainActorToBusinessActor", 7030, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7036ConnectMainActorToBusinessActor()
         {
             string sql = "";
@@ -688,7 +686,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert7038ConnectAllEmployeeToAllBusiness", 7030, OpusAppVer.Opus70, 0, OpusBuild.All)]
+        [OpusDB("Convert7038ConnectAllEmployeeToAllBusiness", 7030, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7038ConnectAllEmployeeToAllBusiness()
         {
             DataSet employeeIDList = new EmployeeFetcher().GetActiveEmployeeIDList();
@@ -702,7 +700,7 @@ namespace OPUS.DataAccess
         }
 
   
-        [OpusDB("Convert7040UpdateEmployeeActorWithEmployeeNo", 7040, OpusAppVer.Opus70, 0, OpusBuild.All)]
+        [OpusDB("Convert7040UpdateEmployeeActorWithEmployeeNo", 7040, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public void Convert7040UpdateEmployeeActorWithEmployeeNo()
         {
             string sql = "";

@@ -6,12 +6,11 @@ using System.Windows.Forms;
 using OPUS.General;
 using System.Data;
 using OPUS.Main;
-using OPUS.Klass;
 namespace OPUS.DataAccess
 {
     partial class OpusConvert
     {
-        [OpusDB("Convert6010PasientToSePatientActor", 6010, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.Sweden)]
+        [OpusDB("Convert6010PasientToSePatientActor", 6010, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.Sweden)]
         public void Convert6010PasientToSePatientActor()
         {
             int i = 0;
@@ -61,7 +60,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("Convert6014PasientToFiPatientActor", 6014, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.Finland)]
+        [OpusDB("Convert6014PasientToFiPatientActor", 6014, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.Finland)]
         public void Convert6014PasientToFiPatientActor()
         {
             int i = 0;
@@ -101,7 +100,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("Convert6011PasientToImpression", 6011, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6011PasientToImpression", 6011, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6011PasientToImpression()
         {
            
@@ -128,7 +127,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("Convert6012PasientGammeltEtternavnToPreLastName", 6012, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6012PasientGammeltEtternavnToPreLastName", 6012, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6012PasientGammeltEtternavnToPreLastName()
         {
             SqlTransaction Trans;
@@ -174,7 +173,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB("Convert6013PatNummerSerieToNumberHolder", 6013, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6013PatNummerSerieToNumberHolder", 6013, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6013PatNummerSerieToNumberHolder()
         {
             SqlTransaction Trans;
@@ -224,7 +223,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB("Convert6015_PasGrupperActorGroup", 6015, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6015_PasGrupperActorGroup", 6015, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6015_PasGrupperActorGroup()
         {
             SqlTransaction Trans;
@@ -284,7 +283,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB("Convert6021Addresses", 6021, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6021Addresses", 6021, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6021Addresses()
         {
             
@@ -306,7 +305,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(SQL, ref i, ref rs);
         }
 
-        [OpusDB("Convert6022Phone", 6022, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6022Phone", 6022, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6022Phone()
         {
             SqlTransaction Trans;
@@ -412,7 +411,7 @@ namespace OPUS.DataAccess
 
 
 
-        [OpusDB("Convert6023Guardian", 6023, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6023Guardian", 6023, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6023Guardian()
         {
             int i = 0;
@@ -546,7 +545,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB("Convert6024Employee", 6024, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6024Employee", 6024, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6024Employee()
         {
             String SQL = "";
@@ -626,7 +625,7 @@ namespace OPUS.DataAccess
         }
         
 
-        [OpusDB("Convert6025EmployeeReseptID", 6025, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.Sweden)]
+        [OpusDB("Convert6025EmployeeReseptID", 6025, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.Sweden)]
         public void Convert6025EmployeeReseptID()
         {
             SqlTransaction Trans;
@@ -663,7 +662,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("Convert6026EmployeeReseptIDNo", 6026, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.Norway)]
+        [OpusDB("Convert6026EmployeeReseptIDNo", 6026, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.Norway)]
         public void Convert6026EmployeeReseptIDNo()
         {
             SqlTransaction Trans;
@@ -716,7 +715,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("Convert6027Business", 6027, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6027Business", 6027, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6027Business()
         {
             // BusinessActor
@@ -768,7 +767,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(SQL, ref i, ref rs);
 
         }
-        [OpusDB("Convert6028lnkEmployeeBusiness", 6028, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6028lnkEmployeeBusiness", 6028, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6028lnkEmployeeBusiness()
         {
             // Employee_Business
@@ -786,7 +785,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("Convert6029CompanyToEconomySettingActor", 6029, General.OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.All)]
+        [OpusDB("Convert6029CompanyToEconomySettingActor", 6029, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6029CompanyToEconomySettingActor()
         {
             String SQL = "";

@@ -40,7 +40,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Merker alle ueksporterte journaler fram til siste eksportdato som eksportert
         /// </summary>
-        [OpusDB("Convert5000", 5000, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Convert5000", 5000, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public  void Convert5000()
         {
             int intRecordsAffected = 0;
@@ -85,7 +85,7 @@ namespace OPUS.DataAccess
                         // dated that day is included. For example, a latest export at 2010-03-15
                         // 10:00 gives Dato <= 2010-03-15 23:59:59. Setting EcoExport_ID to -1
                         // marks the journal as exported without linking it to a real export.
-                        strSQL = "UPDATE Journal SET EcoExport_ID = -1 WHERE EcoExport_ID IS NULL AND KODE IN (2100) AND Status = 'U' AND Hon <> 0 AND Dato <= " + Functions.GetSQLDate(new DateTime(exDate.Year, exDate.Month, exDate.Day, 23, 59, 59)) + " AND RID = " + rid;
+                        strSQL = "UPDATE Journal SET EcoExport_ID = -1 WHERE EcoExport_ID IS NULL AND KODE IN (2100) AND Status = 'U' AND Hon <> 0 AND Dato <= " + OPUS.General.Functions.GetSQLDate(new DateTime(exDate.Year, exDate.Month, exDate.Day, 23, 59, 59)) + " AND RID = " + rid;
                         MSSQLDM.ExecuteSQL(strSQL, ref intRecordsAffected, ref strMessage);
                     }
                 }
@@ -348,7 +348,7 @@ namespace OPUS.DataAccess
 /// pasientene. Sist tar den også å konverterer '-karakteren til ´ i noen fritekst
 /// felt
 /// </summary>
-        [OpusDB("Convert6000DeleteTestPatient", 6000, OpusAppVer.Opus51, 0, OpusBuild.Customer)]
+        [OpusDB("Convert6000DeleteTestPatient", 6000, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6000DeleteTestPatient()
         {
             int recordsAffected = 0;
@@ -379,7 +379,7 @@ namespace OPUS.DataAccess
         /// OPUS 6.0 - Denne metoden fyller konfigurasjonen med tabellene i OPUS 6.0
         /// og lager nye tabeller.
         /// </summary>
-        [OpusDB("Convert6001RenameTables", 6001, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Convert6001RenameTables", 6001, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6001RenameTables()
         {
             // The table configuration is cleared, so it holds only the 6.0 tables before
@@ -397,7 +397,7 @@ namespace OPUS.DataAccess
         /// OPUS 6.0 - Denne metoden retter ugyldige datoer og verdier i gamle tabeller,
         /// gir sentrale tabeller nytt navn med Suffix=TableOld og lager views.
         /// </summary>
-        [OpusDB("Convert6002RenameTables", 6002, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Convert6002RenameTables", 6002, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6002RenameTables()
         {
             int recordsAffected = 0;
@@ -434,7 +434,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// OPUS 6.0 - Denne metoden lage stored procedures samt gjør endring av konfigurasjon 
         /// </summary>
-        [OpusDB("Convert6003AddSPS", 6003, OpusAppVer.Opus51, 3, OpusBuild.All)]
+        [OpusDB("Convert6003AddSPS", 6003, OpusAppVer.Opus51, 3, OPUS.Main.OpusBuild.General)]
         public void Convert6003AddSPS()
         {
             // The stored procedure list is replaced in the configuration before the procedures are
@@ -448,7 +448,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// OPUS 6.0 - Denne metoden legger inn de nødvendige Predefines
         /// </summary>
-        [OpusDB("Convert6004AddPreDef", 6004, OpusAppVer.Opus51, 4, OpusBuild.All)]
+        [OpusDB("Convert6004AddPreDef", 6004, OpusAppVer.Opus51, 4, OPUS.Main.OpusBuild.General)]
         public void Convert6004AddPreDef() 
         {
             OpusDBPredef _objOpusDBPredef = new OpusDBPredef(MSSQLDM.DB);
@@ -466,7 +466,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// OPUS 6.0 - Denne metoden lage SQL functions som blir  nødevdige for konvertering
         /// </summary>
-        [OpusDB("Convert6005CreateConvertFunctions", 6005, OpusAppVer.Opus51, 5, OpusBuild.All)]
+        [OpusDB("Convert6005CreateConvertFunctions", 6005, OpusAppVer.Opus51, 5, OPUS.Main.OpusBuild.General)]
         public void Convert6005CreateConvertFunctions() 
         {
             string sql = "";
@@ -516,7 +516,7 @@ namespace OPUS.DataAccess
         /// I denne metoden blir pasientene der eksel fra gamle versjoner av kundearkivet
         /// konvertert til nye MainActor tabellen
         /// </summary>
-        [OpusDB("Convert6006PasientToMainActor", 6006, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Convert6006PasientToMainActor", 6006, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6006PasientToMainActor()
         {
             string sql = "";
@@ -762,7 +762,7 @@ namespace OPUS.DataAccess
         /// I denne metoden blir pasientene der eksel fra gamle versjoner av kundearkivet
         /// konvertert til nye CustomerActor og PatientActor tabellene
         /// </summary>
-        [OpusDB("Convert6008PasientToCustomerActorAndPatientActor", 6008, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Convert6008PasientToCustomerActorAndPatientActor", 6008, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6008PasientToCustomerActorAndPatientActor()
         {
             String sql = "";
@@ -862,7 +862,7 @@ namespace OPUS.DataAccess
         /// I denne metoden blir pasientene der eksel fra gamle versjoner av kundearkivet
         /// konvertert til nye NOPatientActor tabellen
         /// </summary>
-        [OpusDB("Convert6009PasientToNoPatientActor", 6009, OpusAppVer.Opus51, 0, OpusBuild.Customer)]
+        [OpusDB("Convert6009PasientToNoPatientActor", 6009, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public void Convert6009PasientToNoPatientActor()
         {
             //skal kun utføres der det ikke er Internal eller None patient

@@ -73,6 +73,69 @@ namespace OPUS.DataAccess
 			_tableType = tableType; 
 		}
 		
+		/// <summary>
+		/// The forms below name no build; they stand for every build, like DBEntity's default.
+		/// </summary>
+		public OpusDBAttribute()
+		{
+			_opusLang = OpusBuild.General;
+		}
+
+		public OpusDBAttribute(string name, short orderNum)
+			: this(name, orderNum, OpusAppVer.Opus51, 0, OpusBuild.General)
+		{
+		}
+
+		public OpusDBAttribute(string name, short orderNum, OpusAppVer appVer)
+			: this(name, orderNum, appVer, 0, OpusBuild.General)
+		{
+		}
+
+		public OpusDBAttribute(string name, short orderNum, OpusAppVer appVer, short dbver)
+			: this(name, orderNum, appVer, dbver, OpusBuild.General)
+		{
+		}
+
+		public OpusDBAttribute(string name, short orderNum, OpusAppVer appVer, short dbver, OpusAppVer opus_71, short opus71Version)
+			: this(name, orderNum, appVer, dbver, OpusBuild.General, opus_71, opus71Version)
+		{
+		}
+
+		public OpusDBAttribute(string OpusObjectName, OpusAppVer MinCommandVersion, short MinCommandBuild, OpusAppVer MaxCommandVersion, short MaxCommandBuild)
+			: this(OpusObjectName, 0, MinCommandVersion, MinCommandBuild, OpusBuild.General, MaxCommandVersion, MaxCommandBuild)
+		{
+		}
+
+		/// <summary>
+		/// An update step named by its number alone: the number is also its DB version.
+		/// </summary>
+		public OpusDBAttribute(short orderNum, OpusAppVer appVer)
+			: this(orderNum, appVer, orderNum, OpusBuild.General)
+		{
+		}
+
+		public OpusDBAttribute(short orderNum, OpusAppVer appVer, short dbver)
+			: this(orderNum, appVer, dbver, OpusBuild.General)
+		{
+		}
+
+		/// <summary>
+		/// Named form of an update step: OpusVersion is AppVer, FromBuildNumber is DBVer.
+		/// </summary>
+		public OpusAppVer OpusVersion
+		{
+			get { return _appVer; }
+			set { _appVer = value; }
+		}
+
+		public short FromBuildNumber
+		{
+			get { return _dbver; }
+			set { _dbver = value; }
+		}
+
+		public short ToBuildNumber { get; set; }
+
 		public string Name 
 		{ 
 			get 

@@ -8,7 +8,6 @@ using Microsoft.SqlServer.Management.Smo;
 using Microsoft.SqlServer.Management.Sdk.Sfc;
 using OPUS.BusinessLogic;
 using OPUS.Main;
-using OpusTableName = OPUS.Enums.OpusTableName;
 
 namespace OPUS.DataAccess
 {

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// rows. The method returns a new, unsaved table on each call and does not read any
         /// existing data.
         /// </summary>
-        [OpusDB("Setting", 10, OpusAppVer.Opus60, 0, (OpusBuild.Default|OpusBuild.Supervisor))]
+        [OpusDB("Setting", 10, OpusAppVer.Opus60, 0, (OpusBuild.Default|OPUS.Main.OpusBuild.General))]
         public DSSetting.SettingDataTable PopulateSetting()
         {
             // Most rows pass CCountryNo (0) in this position. Rows 171, 172 and 176 to 180, 218

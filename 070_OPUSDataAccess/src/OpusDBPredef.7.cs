@@ -4,7 +4,6 @@ using System.Reflection;
 using OPUS.Main;
 using OPUS.DataAccess.Properties;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.Administration;
 
 namespace OPUS.DataAccess
 {
@@ -16,7 +15,7 @@ namespace OPUS.DataAccess
         /// which this table applies, then the builds it applies to. The same window rules are
         /// checked in AddPredefines and AddDataTable.
         /// </summary>
-        [OpusDB("VAT", 80, OpusAppVer.Opus60, 0, OpusBuild.All)]
+        [OpusDB("VAT", 80, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public DSVAT.VATDataTable PopulateVAT()
         {
             DSVAT.VATDataTable dsVAT = new DSVAT.VATDataTable();
@@ -36,7 +35,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region opus6.0DBver.1203
-        [OpusDB("TreatmentColour", 77, OpusAppVer.Opus60, 1203, OpusBuild.All)]
+        [OpusDB("TreatmentColour", 77, OpusAppVer.Opus60, 1203, OPUS.Main.OpusBuild.General)]
         public DSTreatmentColour.TreatmentColourDataTable PopulateTreatmentColour()
         {
             DSTreatmentColour.TreatmentColourDataTable dsTreatmentColour = new DSTreatmentColour.TreatmentColourDataTable();
@@ -62,7 +61,7 @@ namespace OPUS.DataAccess
             return dsTreatmentColour;
         }
 
-        [OpusDB("Measurement", 78, OpusAppVer.Opus60, 1203, OpusBuild.All)]
+        [OpusDB("Measurement", 78, OpusAppVer.Opus60, 1203, OPUS.Main.OpusBuild.General)]
         public Measurement.MeasurementDataTable PopulateMeasurement()
         {
             Measurement.MeasurementDataTable dtMeasurement = new Measurement.MeasurementDataTable();
@@ -79,7 +78,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region opus7.1DBver.2033
-        [OpusDB("STBPatientGroups", 79, OpusAppVer.Opus71, 2033, OpusBuild.All)]
+        [OpusDB("STBPatientGroups", 79, OpusAppVer.Opus71, 2033, OPUS.Main.OpusBuild.General)]
         public DSSTBPatientGroups.STBPatientGroupsDataTable PopulateSTBPatientGroups()
         {
             // Returns the schema with no rows, so this table is registered but nothing is seeded

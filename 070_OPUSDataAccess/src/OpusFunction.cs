@@ -48,7 +48,7 @@ namespace OPUS.DataAccess
             {
                 if (_db != null)
                     return _db.CurrentBuild;
-                return OPUS.Main.OpusBuild.NONE;
+                return OPUS.Main.OpusBuild.None;
             }
         }
 
@@ -113,8 +113,8 @@ namespace OPUS.DataAccess
 
                         if (opusDBAttr.TableType != OpusTableType.System)
                         {
-                            if ((opusDBAttr.OpusBuild & CurrentBuild) != OPUS.Main.OpusBuild.NONE ||
-                                CurrentBuild == OPUS.Main.OpusBuild.NONE)
+                            if ((opusDBAttr.OpusBuild & CurrentBuild) != OPUS.Main.OpusBuild.None ||
+                                CurrentBuild == OPUS.Main.OpusBuild.None)
                                 if (opusDBAttr.AppVer < CurrentAppVer ||
                                     (opusDBAttr.AppVer == CurrentAppVer && opusDBAttr.DBVer <= CurrentDBVer))
                                 {
@@ -148,7 +148,7 @@ namespace OPUS.DataAccess
 
         #region General functions
 
-        [OpusDB("GetNoOfBookingObject", 10, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("GetNoOfBookingObject", 10, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public Function GetNoOfBookingObject()
         {
             Function f = new Function("GetNoOfBookingObject", OpusAppVer.Opus60, 0, "");
@@ -165,7 +165,7 @@ namespace OPUS.DataAccess
             return f;
         }
 
-        [OpusDB("GetArrayList", 20, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("GetArrayList", 20, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public Function GetArrayList()
         {
             Function f = new Function("GetArrayList", OpusAppVer.Opus60, 0, "");
@@ -201,7 +201,7 @@ namespace OPUS.DataAccess
             return f;
         }
 
-        [OpusDB("GetNameFromKode", 30, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("GetNameFromKode", 30, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public Function GetNameFromKode()
         {
             Function f = new Function("GetNameFromKode", OpusAppVer.Opus60, 0, "");
@@ -276,7 +276,7 @@ namespace OPUS.DataAccess
             return f;
         }
 
-        [OpusDB("GetTypeOfPayment", 32, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("GetTypeOfPayment", 32, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public Function GetTypeOfPayment()
         {
             Function f = new Function("GetTypeOfPayment", OpusAppVer.Opus60, 0, "");
@@ -314,7 +314,7 @@ namespace OPUS.DataAccess
             return f;
         }
 
-        [OpusDB("GetSurfaceString", 34, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("GetSurfaceString", 34, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public Function GetSurfaceString()
         {
             Function f = new Function("GetSurfaceString", OpusAppVer.Opus60, 0, "");
@@ -379,7 +379,7 @@ namespace OPUS.DataAccess
             return f;
         }
 
-        [OpusDB("CheckSwedishSSN", 40, OpusAppVer.Opus62, 0, OPUS.Main.OpusBuild.SWEDEN)]
+        [OpusDB("CheckSwedishSSN", 40, OpusAppVer.Opus62, 0, OPUS.Main.OpusBuild.Sweden)]
         public Function CheckSwedishSSN()
         {
             Function f = new Function("CheckSwedishSSN", OpusAppVer.Opus60, 0, "Checks swedish ssn, returns 1 if valid else 0");
@@ -420,7 +420,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB("EncryptString", 50, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("EncryptString", 50, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public Function EncryptString()
         {
             Function f = new Function("EncryptString", OpusAppVer.Opus70, 0, "");
@@ -484,7 +484,7 @@ namespace OPUS.DataAccess
             return f;
         }
 
-        [OpusDB("DecryptString", 51, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("DecryptString", 51, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public Function DecryptString()
         {
             Function f = new Function("DecryptString", OpusAppVer.Opus70, 0, "");
@@ -588,7 +588,7 @@ namespace OPUS.DataAccess
             return f;
         }
 
-        [OpusDB("SetTime", 60, OpusAppVer.Opus71, 2004, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("SetTime", 60, OpusAppVer.Opus71, 2004, OPUS.Main.OpusBuild.General)]
         public Function SetTime()
         {
             Function f = new Function("SetTime", OpusAppVer.Opus71, 2004, "");
@@ -612,7 +612,7 @@ namespace OPUS.DataAccess
             return f;
         }
 
-        [OpusDB("CanUserJoinGroup", 70, OpusAppVer.Opus71, 2145, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("CanUserJoinGroup", 70, OpusAppVer.Opus71, 2145, OPUS.Main.OpusBuild.General)]
         public Function CanUserJoinGroup()
         {
             Function f = new Function("CanUserJoinGroup", OpusAppVer.Opus71, 2145, "Function used to check if a user is allowed to become a group member.");
@@ -620,7 +620,7 @@ namespace OPUS.DataAccess
             return f;
         }
 
-        [OpusDB("GetRefDateForHonRed", 80, OpusAppVer.Opus71, 2301, OPUS.Main.OpusBuild.ALL)]
+        [OpusDB("GetRefDateForHonRed", 80, OpusAppVer.Opus71, 2301, OPUS.Main.OpusBuild.General)]
         public Function GetRefDateForHonRed()
         {
             Function f = new Function("GetRefDateForHonRed", OpusAppVer.Opus71, 2301, "");

@@ -1,6 +1,5 @@
 using System;
 using System.Linq;
-using Opus.Constants;
 using OPUS.Main;
 
 namespace OPUS.DataAccess
@@ -9,7 +8,7 @@ namespace OPUS.DataAccess
     /// Holds stored procedure definitions, one method per versioned procedure, each returning an SP
     /// whose CommandLine carries the T-SQL to create it.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         #region SearchFreeWorkPeriodsBELSAVEL 2308-2309
 
@@ -17,7 +16,7 @@ namespace OPUS.DataAccess
         /// The attribute's name and number pair with the SP built below; the shown arguments mark
         /// this definition as covering 2308 through 2309 of Opus71, matching the region name.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2308, OpusBuild.Unknown, OpusAppVer.Opus71, 2309)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2308, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2309)]
         public SP SearchFreeWorkPeriodsBELSAVEL2309()
         {
             // The name and version arguments repeat the attribute's values and must be kept in

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// "to" build must equal the "from" build of the next definition, or the upgrade chain
         /// breaks.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus70, 1795, Main.OpusBuild.Current, OpusAppVer.Opus70, 1802)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus70, 1795, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1802)]
         public SP UpdateEmployee1802()
         {
             // The version range here repeats the attribute on the method. Change both together.
@@ -137,7 +137,7 @@ namespace OPUS.DataAccess
         /// This definition moves Opus70 from build 1802 to 1869. It adds HasDNumber and otherwise
         /// repeats the previous script.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus70, 1802, Main.OpusBuild.Current, OpusAppVer.Opus70, 1869)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus70, 1802, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1869)]
         public SP UpdateEmployee1869()
         {
             // Keep this range identical to the attribute above.
@@ -242,7 +242,7 @@ namespace OPUS.DataAccess
         /// lower, but the application version is higher, so ordering has to compare the version
         /// before the build. The script is unchanged from the 1869 definition.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus70, 1869, Main.OpusBuild.Current, OpusAppVer.Opus71, 1856)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus70, 1869, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1856)]
         public SP UpdateEmployee1856()
         {
             // Keep this range identical to the attribute above.
@@ -342,7 +342,7 @@ namespace OPUS.DataAccess
         /// This definition moves Opus71 from build 1856 to 1870. It adds WorkPeriodNoBusiness,
         /// which is stored on EmployeeActor, not MainActor.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 1856, Main.OpusBuild.Current, OpusAppVer.Opus71, 1870)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 1856, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1870)]
         public SP UpdateEmployee1870()
         {
             // Keep this range identical to the attribute above.

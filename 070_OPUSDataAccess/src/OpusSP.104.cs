@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// 2433, and the next method starts at 2433. Each version's end build must equal the
         /// following version's start build, or a database at that build finds no script to apply.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2397, OpusBuild.Any, OpusAppVer.Opus71, 2433)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2397, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2433)]
         public SP UpdateEmployee2433()
         {
             // The version numbers here must match the attribute above. The empty string is passed
@@ -136,7 +136,7 @@ namespace OPUS.DataAccess
         /// This follows the 2433 version, covering builds 2433 to 2512. It adds
         /// IndependentPractitioner, which is otherwise the same as the 2433 body.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2433, OpusBuild.Any, OpusAppVer.Opus71, 2512)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2433, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2512)]
         public SP UpdateEmployee2512()
         {
             // The build numbers must stay in step with the attribute above.
@@ -238,7 +238,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers builds 2512 to 2600. It adds NationalRegistryId to the 2512 body.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2512, OpusBuild.Any, OpusAppVer.Opus71, 2600)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2512, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2600)]
         public SP UpdateEmployee2600()
         {
             // The build numbers must stay in step with the attribute above.
@@ -343,7 +343,7 @@ namespace OPUS.DataAccess
         /// This version covers builds 2600 to 2724. It differs from the 2600 version only in the
         /// NationalRegistryId length.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2600, OpusBuild.Any, OpusAppVer.Opus71, 2724)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2600, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2724)]
         public SP UpdateEmployee2724()
         {
             // The build numbers must stay in step with the attribute above.

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// (Opus71 build 2724 up to Opus71 build 2990), so a change to one must be made to the
         /// other as well.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2724, OpusBuild.max, OpusAppVer.Opus71, 2990)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2724, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2990)]
         public SP UpdateEmployee2990()
         {
             // The empty string argument is passed through unchanged. This script covers the range
@@ -141,7 +141,7 @@ namespace OPUS.DataAccess
         /// This range starts at build 2990, where UpdateEmployee2990 ends, and runs to build 3085.
         /// The constructor on line 111 must carry the same bounds.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2990, OpusBuild.max, OpusAppVer.Opus71, 3085)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus71, 2990, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3085)]
         public SP UpdateEmployee3085()
         {
             SP sp = new SP("UpdateEmployee", OpusAppVer.Opus71, 2990, "", OpusAppVer.Opus71, 3085);
@@ -252,7 +252,7 @@ namespace OPUS.DataAccess
         /// Patient range: from Opus60 build 1404 to Opus62 build 1500. These values must match the
         /// constructor on line 208.
         /// </summary>
-        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 1404, OpusBuild.max, OpusAppVer.Opus62, 1500)]
+        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 1404, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP UpdatePatient1500()
         {
             SP sp = new SP("UpdatePatient", OpusAppVer.Opus60, 1404, "", OpusAppVer.Opus62, 1500);

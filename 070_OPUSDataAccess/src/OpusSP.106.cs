@@ -2,7 +2,6 @@ namespace OPUS.DataAccess
 {
     #region *** USING ***
     
-    using OPUS.Objects;
     using OPUS.Main;
 
     #endregion USING
@@ -21,7 +20,7 @@ namespace OPUS.DataAccess
         /// that point. Keep the ranges touching so that no build is left without a script or given
         /// two.
         /// </summary>
-        [OpusDBAttribute("UpdatePatient", 670, OpusAppVer.Opus60, 1500, OpusBuild.MaxValue,
+        [OpusDBAttribute("UpdatePatient", 670, OpusAppVer.Opus60, 1500, OPUS.Main.OpusBuild.General,
         OpusAppVer.Opus62, 1640)]
         public SP UpdatePatient1640()
         {
@@ -235,7 +234,7 @@ namespace OPUS.DataAccess
         /// This version starts at Opus62 1640, where UpdatePatient1640 stops, and is replaced from
         /// Opus62 1668.
         /// </summary>
-        [OpusDBAttribute("UpdatePatient", 670, OpusAppVer.Opus62, 1640, OpusBuild.MaxValue,
+        [OpusDBAttribute("UpdatePatient", 670, OpusAppVer.Opus62, 1640, OPUS.Main.OpusBuild.General,
         OpusAppVer.Opus62, 1668)]
         public SP UpdatePatient1668()
         {
@@ -358,7 +357,7 @@ namespace OPUS.DataAccess
         /// This version starts at Opus62 1668, where UpdatePatient1668 stops. It applies up to
         /// Opus62 1685.
         /// </summary>
-        [OpusDBAttribute("UpdatePatient", 670, OpusAppVer.Opus62, 1668, OpusBuild.MaxValue,
+        [OpusDBAttribute("UpdatePatient", 670, OpusAppVer.Opus62, 1668, OPUS.Main.OpusBuild.General,
         OpusAppVer.Opus62, 1685)]
         public SP UpdatePatient1685()
         {

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
 		/// at 1687, and the last starts at 1983. Adding a version means closing the previous range
 		/// at the new start build.
 		/// </summary>
-		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus62, 1685, OpusBuild.Max , OpusAppVer.Opus62,1687)]  	public SP UpdatePatient1687()
+		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus62, 1685, OPUS.Main.OpusBuild.General , OpusAppVer.Opus62,1687)]  	public SP UpdatePatient1687()
 		{
 			// These bounds repeat those in the attribute above and must be kept equal to them.
 			SP sp = new SP("UpdatePatient", OpusAppVer.Opus62, 1685, "", OpusAppVer.Opus62,1687);
@@ -149,7 +149,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus62, 1687, OpusBuild.Max , OpusAppVer.Opus71,1983)]  		public SP UpdatePatient1983()
+		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus62, 1687, OPUS.Main.OpusBuild.General , OpusAppVer.Opus71,1983)]  		public SP UpdatePatient1983()
 		{
 			// Bounds match the attribute above: Opus62 build 1687 up to Opus71 build 1983.
 			SP sp = new SP("UpdatePatient", OpusAppVer.Opus62, 1687, "", OpusAppVer.Opus71, 1983);
@@ -257,7 +257,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 1983, OpusBuild.Max , OpusAppVer.Opus71 ,2010)]  	public SP UpdatePatient2010()
+		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 1983, OPUS.Main.OpusBuild.General , OpusAppVer.Opus71 ,2010)]  	public SP UpdatePatient2010()
 		{
 			// Bounds match the attribute above: Opus71 build 1983 up to build 2010.
 			SP sp = new SP("UpdatePatient", OpusAppVer.Opus71, 1983, "", OpusAppVer.Opus71, 2010);

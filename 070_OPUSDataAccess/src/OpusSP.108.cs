@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
     /// </summary>
     internal partial class OpusSP
     {
-        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 2010, OPUS.Main.OpusBuild.Eoo,
+        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 2010, OPUS.Main.OpusBuild.General,
                                  OpusAppVer.Opus71, 2531)]
         public SP UpdatePatient2531()
         {
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess
         /// The start of this range equals the end of the previous definition, and the upgrade step
         /// picks a version by that range. Changing one number breaks the chain.
         /// </summary>
-        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 2531, OPUS.Main.OpusBuild.Eoo,
+        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 2531, OPUS.Main.OpusBuild.General,
                                  OpusAppVer.Opus71, 2918)]
         public SP UpdatePatient2918()
         {
@@ -284,7 +284,7 @@ namespace OPUS.DataAccess
         /// This range continues from the end of the previous definition. Keep the attribute and the
         /// constructor below in step.
         /// </summary>
-        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 2918, OPUS.Main.OpusBuild.Eoo,
+        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus71, 2918, OPUS.Main.OpusBuild.General,
                                  OpusAppVer.Opus71, 3061)]
         public SP UpdatePatient3061()
         {

@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
 	/// </summary>
 	internal partial class OpusSP
 	{
-        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1404, OpusBuild.Latest, OpusAppVer.Opus62, 1500)]
+        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1404, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP InsertPatient1500()
 		{
             // The name and version bounds passed to SP repeat those in the OpusDB attribute above.
@@ -184,7 +184,7 @@ namespace OPUS.DataAccess
         /// This range starts at 1500, where InsertPatient1500 ends, so the updater picks one of the
         /// two scripts by build.
         /// </summary>
-        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1500, OpusBuild.Latest, OpusAppVer.Opus62, 1640)]
+        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1500, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1640)]
         public SP InsertPatient1640()
         {
             // Same bounds as the attribute above: 1500 up to 1640.
@@ -330,7 +330,7 @@ namespace OPUS.DataAccess
         /// InsertGuardian creates a guardian actor and links it to an existing patient through
         /// lnkPatientGuardian. This script covers 1060 up to 1500.
         /// </summary>
-        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus60, 1060, OpusBuild.Latest, OpusAppVer.Opus62, 1500)]
+        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus60, 1060, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP InsertGuardian1500()
 		{
             // The bounds must match the OpusDB attribute above.
@@ -424,7 +424,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// From build 1500 on, this script replaces InsertGuardian1500, whose range ends at 1500.
         /// </summary>
-        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus62, 1500, OpusBuild.Latest, OpusAppVer.Opus62, 1687)]
+        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1687)]
         public SP InsertGuardian1687()
         {
             SP _sp = new SP("InsertGuardian", OpusAppVer.Opus62, 1500, "", OpusAppVer.Opus62, 1687);
@@ -497,7 +497,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This range starts at 1682, below the 1687 at which InsertGuardian1687 ends.
         /// </summary>
-        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus62, 1682, OpusBuild.Latest, OpusAppVer.Opus71, 2445)]
+        [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus62, 1682, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2445)]
         public SP InsertGuardian2445()
         {
             // The bounds must match the OpusDB attribute above: 1682 up to 2445.

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// The procedure name and the Opus71 2309 and 2310 values repeat those passed to the SP
         /// constructor below. The method name ends in the last of these values.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", (short)6501, OpusAppVer.Opus71, (short)2309, OpusBuild.Undefined, OpusAppVer.Opus71, (short)2310)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", (short)6501, OpusAppVer.Opus71, (short)2309, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2310)]
         public SP SearchFreeWorkPeriodsBELSAVEL2310()
         {
             var sp = new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, (short)2309

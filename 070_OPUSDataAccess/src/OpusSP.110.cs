@@ -1,7 +1,6 @@
 using System.Data.SqlClient;
 using OPUS.Main;
 using System.Windows.Forms;
-using OPUS.UIUtilities;
 
 namespace OPUS.DataAccess
 {
@@ -20,7 +19,7 @@ namespace OPUS.DataAccess
 
         #region UpdateGuardian 7.1.4.2798
         [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus71, 2555,
-            OpusBuild.Unknown, OpusAppVer.Opus71, 2798)]
+            OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2798)]
         public SP UpdateGuardian2798()
         {
             // The version range passed to SP must match the OpusDB attribute above. The attribute
@@ -139,7 +138,7 @@ namespace OPUS.DataAccess
         /// script ends, so the two ranges meet at one build.
         /// </summary>
         [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus71, 2798,
-            OpusBuild.Unknown, OpusAppVer.Opus71, 2874)]
+            OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2874)]
         public SP UpdateGuardian2874()
         {
             // Keep the constructor range identical to the attribute range above.
@@ -231,7 +230,7 @@ namespace OPUS.DataAccess
         /// value written both here and in the constructor below.
         /// </summary>
         [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus71, 2874,
-           OpusBuild.Unknown, OpusAppVer.Opus71, 3096)]
+           OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3096)]
         public SP UpdateGuardian3108()
         {
             // The attribute and the constructor carry the same start and end builds, and they must
@@ -324,7 +323,7 @@ namespace OPUS.DataAccess
         /// DeleteGuardian has one script that spans from build 0 of Opus60 up to 1500 of Opus62.
         /// </summary>
         [OpusDB("DeleteGuardian", 5703, OpusAppVer.Opus60, 0,
-            OpusBuild.Unknown, OpusAppVer.Opus62, 1500)]
+            OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP DeleteGuardian1500()
         {
             // The constructor repeats the version span given in the attribute.
@@ -379,7 +378,7 @@ namespace OPUS.DataAccess
         /// The first InsertCustomer script applies from Opus60 build 1137 up to Opus62 build 1500.
         /// </summary>
         [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus60, 1137,
-            OpusBuild.Unknown, OpusAppVer.Opus62, 1500)]
+            OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP InsertCustomer1500()
         {
             // The constructor span must stay the same as the attribute span.
@@ -500,7 +499,7 @@ namespace OPUS.DataAccess
         /// This script begins at 1500, the end build of the 1137 script, and runs to 1640.
         /// </summary>
         [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus60, 1500,
-            OpusBuild.Unknown, OpusAppVer.Opus62, 1640)]
+            OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1640)]
         public SP InsertCustomer1640()
         {
             // The constructor span must match the attribute above.

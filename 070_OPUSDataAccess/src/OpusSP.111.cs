@@ -6,13 +6,13 @@ namespace OPUS.DataAccess
 
         //InsertCustomer
 
-[OpusDB("InsertCustomer", 2540, OpusDBTools.OpusAppVer.Opus62, 1640, OPUS.Main.OpusBuild.All, OpusDBTools.OpusAppVer.Opus62, 1685)]
+[OpusDB("InsertCustomer", 2540, OpusAppVer.Opus62, 1640, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1685)]
 public SP InsertCustomer1685()
 {
 // Each method in this region yields the full CREATE script for one schema step; the attribute and
 // this constructor carry the same version pair, so changing one without the other puts the script
 // on the wrong upgrade step.
-SP _thisSP = new SP("InsertCustomer", OpusDBTools.OpusAppVer.Opus62, 1640, "", OpusDBTools.OpusAppVer.Opus62, 1685);
+SP _thisSP = new SP("InsertCustomer", OpusAppVer.Opus62, 1640, "", OpusAppVer.Opus62, 1685);
 _commandLine = "";
 _commandLine += "     CREATE PROCEDURE dbo.InsertCustomer\n";
 _commandLine += "(\n";
@@ -111,12 +111,12 @@ _commandLine += "Exec SelectCustomer @ActorID\n";
 _thisSP.CommandLine = _commandLine;
 return _thisSP;
 }
-[OpusDB("InsertCustomer", 2540, OpusDBTools.OpusAppVer.Opus62, 1685, OPUS.Main.OpusBuild.All, OpusDBTools.OpusAppVer.Opus70, 1795)]
+[OpusDB("InsertCustomer", 2540, OpusAppVer.Opus62, 1685, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1795)]
 public SP InsertCustomer1795()
 {
 // Adds @Locked, written to CustomerActor; the MainActor insert and the address step match the
 // previous step.
-SP _thisSP = new SP("InsertCustomer", OpusDBTools.OpusAppVer.Opus62, 1685, "", OpusDBTools.OpusAppVer.Opus70, 1795);
+SP _thisSP = new SP("InsertCustomer", OpusAppVer.Opus62, 1685, "", OpusAppVer.Opus70, 1795);
 _commandLine = "";
 _commandLine += "     CREATE PROCEDURE dbo.InsertCustomer\n";
 _commandLine += "(\n";
@@ -198,11 +198,11 @@ _commandLine += "Exec SelectCustomer @ActorID\n";
 _thisSP.CommandLine = _commandLine;
 return _thisSP;
 }
-[OpusDB("InsertCustomer", 2540, OpusDBTools.OpusAppVer.Opus70, 1795, OPUS.Main.OpusBuild.All, OpusDBTools.OpusAppVer.Opus71, 1980)]
+[OpusDB("InsertCustomer", 2540, OpusAppVer.Opus70, 1795, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1980)]
 public SP InsertCustomer1980()
 {
 // Adds @EmailExtranet, stored on MainActor; CustomerActor matches the previous step.
-SP _thisSP = new SP("InsertCustomer", OpusDBTools.OpusAppVer.Opus70, 1795, "", OpusDBTools.OpusAppVer.Opus71, 1980);
+SP _thisSP = new SP("InsertCustomer", OpusAppVer.Opus70, 1795, "", OpusAppVer.Opus71, 1980);
 _commandLine = "";
 _commandLine += "     CREATE PROCEDURE dbo.InsertCustomer\n";
 _commandLine += "(\n";
@@ -286,11 +286,11 @@ _commandLine += "Exec SelectCustomer @ActorID\n";
 _thisSP.CommandLine = _commandLine;
 return _thisSP;
 }
-[OpusDB("InsertCustomer", 2540, OpusDBTools.OpusAppVer.Opus71, 1980, OPUS.Main.OpusBuild.All, OpusDBTools.OpusAppVer.Opus71, 2009)]
+[OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 1980, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2009)]
 public SP InsertCustomer2009()
 {
 // Widens @Initials from 5 to 6 characters and adds @AlternativeID, stored on CustomerActor.
-SP _thisSP = new SP("InsertCustomer", OpusDBTools.OpusAppVer.Opus71, 1980, "", OpusDBTools.OpusAppVer.Opus71, 2009);
+SP _thisSP = new SP("InsertCustomer", OpusAppVer.Opus71, 1980, "", OpusAppVer.Opus71, 2009);
 _commandLine = "";
 _commandLine += "     CREATE PROCEDURE dbo.InsertCustomer\n";
 _commandLine += "(\n";

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// Its target build, 2184, is the source build of InsertCustomer2229 below. Keep the two
         /// ends equal so the versions run one after another without a gap.
         /// </summary>
-        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2009, Main.OpusBuild.Beta, OpusAppVer.Opus71, 2184)]
+        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2009, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2184)]
         public SP InsertCustomer2184()
         {
             // The build pairs passed here repeat the ones in the attribute above. Change them
@@ -275,7 +275,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2184, Main.OpusBuild.Beta, OpusAppVer.Opus71, 2229)]
+        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2184, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2229)]
         public SP InsertCustomer2229()
         {
             // Source build 2184 must stay equal to the target build of InsertCustomer2184, so the

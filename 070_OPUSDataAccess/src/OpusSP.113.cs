@@ -3,7 +3,7 @@ using OPUS.Main;
 
 namespace OPUS.DataAccess
 {
-    internal class OpusSP
+    internal partial class OpusSP
     {
         #region SP's
         #region <<<<<<<<<<<<<<<<<<<<<<<<<<        Customer        >>>>>>>>>>>>>>>>>>>>>>>>>>>>>
@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
         /// 2279), so change them together. The next version starts at 2279, where this one ends,
         /// and the two ranges meet at that number.
         /// </summary>
-        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2229, OpusBuild.INFINITY, OpusAppVer.Opus71, 2279)]
+        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2229, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2279)]
         public SP InsertCustomer2279()
         {
             // The empty string passed to the SP constructor is left as it stands. The generated
@@ -285,7 +285,7 @@ namespace OPUS.DataAccess
         /// This version covers builds from 2279 up to 2357 and takes over where InsertCustomer2279
         /// stops. The attribute and the SP constructor must carry the same pair of build numbers.
         /// </summary>
-        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2279, OpusBuild.INFINITY, OpusAppVer.Opus71, 2357)]
+        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2279, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2357)]
         public SP InsertCustomer2357()
         {
             // This is the same construction as the 2279 version. Only the build range and the

@@ -18,7 +18,7 @@ namespace OPUS.DataAccess {
     /// both in step when the range changes, because the range decides which databases get this
     /// script.
     /// </summary>
-    [OpusDB("InsertCustomer", (short) 2540, OpusAppVer.Opus71, (short) 2357, OpusBuild.Latest, OpusAppVer.Opus71, (short) 2918)]
+    [OpusDB("InsertCustomer", (short) 2540, OpusAppVer.Opus71, (short) 2357, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 2918)]
     public SP InsertCustomer2918() {
       // The empty string is passed in the same position in both versions of this script. Leave it
       // as it is, because its effect is not shown here.
@@ -282,7 +282,7 @@ namespace OPUS.DataAccess {
     /// method's upper build. A newer InsertCustomer script would start at 2920 the same way, so
     /// that each database build matches exactly one script.
     /// </summary>
-    [OpusDB("InsertCustomer", (short) 2540, OpusAppVer.Opus71, (short) 2918, OpusBuild.Latest, OpusAppVer.Opus71, (short) 2920)]
+    [OpusDB("InsertCustomer", (short) 2540, OpusAppVer.Opus71, (short) 2918, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 2920)]
     public SP InsertCustomer2920() {
       // The builds here must match the attribute above, 2918 to 2920. If they differ, the script
       // recorded for a database version and the script that actually runs drift apart.

@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
 	/// whose constructor arguments repeat the release and build range in its OpusDB attribute, so
 	/// the two must be changed together.
 	/// </summary>
-	internal class OpusSP
+	internal partial class OpusSP
 	{
 		#region SP's
 
@@ -15,14 +15,13 @@ namespace OPUS.DataAccess
 		/// Shared scratch buffer: every method resets it to empty before building its script, so
 		/// instances must not be used by two callers at once.
 		/// </summary>
-		string _commandLine;
 
         
 		/// <summary>
 		/// Applies from Opus60 build 1137 up to Opus62 build 1500. The next method starts at build
 		/// 1500, so the build ranges chain end to start.
 		/// </summary>
-		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus60, 1137, OpusBuild.Latest, OpusAppVer.Opus62, 1500)]
+		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus60, 1137, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
 		public SP UpdateCustomer1500()
 		{
 			// The empty string is passed in the same position where the attribute has
@@ -199,7 +198,7 @@ namespace OPUS.DataAccess
 		/// Applies from Opus60 build 1500 up to Opus62 build 1640. The generated script matches
 		/// UpdateCustomer1500 line for line, so only the version range differs.
 		/// </summary>
-		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus60, 1500, OpusBuild.Latest, OpusAppVer.Opus62, 1640)]
+		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus60, 1500, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1640)]
 		public SP UpdateCustomer1640()
 		{
 			SP sp = new SP("UpdateCustomer", OpusAppVer.Opus60, 1500, "", OpusAppVer.Opus62, 1640);
@@ -347,7 +346,7 @@ namespace OPUS.DataAccess
 		    return sp;
 		}
 
-		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus62, 1640, OpusBuild.Latest, OpusAppVer.Opus62, 1685)]
+		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus62, 1640, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1685)]
 		public SP UpdateCustomer1685()
 		{
 			SP sp = new SP("UpdateCustomer", OpusAppVer.Opus62, 1640, "", OpusAppVer.Opus62, 1685);

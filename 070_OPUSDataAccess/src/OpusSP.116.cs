@@ -8,14 +8,13 @@ namespace OPUS.DataAccess
     /// The OpusDB attribute and the SP constructor on each method carry the same pair of version
     /// and build numbers, so the two must be kept in step when a new method is added.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// Shared by the methods that build their script in pieces. Each of those methods resets it
         /// to empty before appending, so text from an earlier call never leaks into the next
         /// script.
         /// </summary>
-        string _commandLine;
 #region UpdateCustomer1795
 /// <summary>
 /// Description: UpdateCustomer, Stored Procedure, Opus70

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// The newer script takes over at build 2229, so the ranges meet at that build without a
         /// gap.
         /// </summary>
-        [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2009, Main.OpusBuild.HIGHEST, OpusAppVer.Opus71, 2229)]
+        [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2009, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2229)]
         public SP UpdateCustomer2229()
         {
             // The empty string argument is passed as it stands. The SP only carries the script
@@ -280,7 +280,7 @@ namespace OPUS.DataAccess
         /// Second version of the script, valid from build 2229 up to 2279. Its range starts where
         /// UpdateCustomer2229 stops.
         /// </summary>
-        [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2229, Main.OpusBuild.HIGHEST, OpusAppVer.Opus71, 2279)]
+        [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2229, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2279)]
         public SP UpdateCustomer2279()
         {
             // The version numbers here match the attribute above and should be changed together

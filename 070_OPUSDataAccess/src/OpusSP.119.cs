@@ -2,9 +2,6 @@ using System.Text;
 using System.Data.SqlClient;
 using System.Data.OleDb;
 using System.Windows.Forms;
-using Opus.MetaDb;
-using Opus.KeyHelper;
-using Opus.DataAccess;
 using OPUS.Main;
 
 
@@ -17,7 +14,7 @@ namespace OPUS.DataAccess
         /// SP constructor below. They must be kept equal when either is changed. The method-name
         /// suffix matches the last attribute value.
         /// </summary>
-        [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2918, OpusBuild.MaxValue, OpusAppVer.Opus71, 2920)]
+        [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2918, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2920)]
         public SP UpdateCustomer2920()
         {
             // The empty string passed here is the same in every definition in this class.
@@ -287,7 +284,7 @@ namespace OPUS.DataAccess
         /// in the order the flags produce: address, phone, enterprise, then image. A table that is
         /// left out shifts the position of every later one.
         /// </summary>
-        [OpusDB("SelectBusinessDynamicByID", 1530, OpusAppVer.Opus60, 0, OpusBuild.MaxValue, OpusAppVer.Opus62, 1500)]
+        [OpusDB("SelectBusinessDynamicByID", 1530, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP SelectBusinessDynamicByID1500()
         {
             SP oSP = new SP("SelectBusinessDynamicByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1500);
@@ -345,7 +342,7 @@ namespace OPUS.DataAccess
         /// for all employees, in the order address, phone, business, team. The Groups flag is
         /// accepted, but nothing in this body reads it.
         /// </summary>
-        [OpusDB("SelectEmployeeDynamic", 500, OpusAppVer.Opus60, 1077, OpusBuild.MaxValue, OpusAppVer.Opus62, 1500)]
+        [OpusDB("SelectEmployeeDynamic", 500, OpusAppVer.Opus60, 1077, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP SelectEmployeeDynamic1500()
         {
             SP oSP = new SP("SelectEmployeeDynamic", OpusAppVer.Opus60, 1077, "", OpusAppVer.Opus62, 1500);
@@ -399,7 +396,7 @@ namespace OPUS.DataAccess
         /// EmployeeID has no default, so callers must always pass it. The tables follow in the
         /// order address, phone, business, team, groups, each present only when its flag is 1.
         /// </summary>
-        [OpusDB("SelectEmployeeDynamicByID", 510, OpusAppVer.Opus60, 1077, OpusBuild.MaxValue, OpusAppVer.Opus62, 1500)]
+        [OpusDB("SelectEmployeeDynamicByID", 510, OpusAppVer.Opus60, 1077, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP SelectEmployeeDynamicByID1500()
         {
             SP oSP = new SP("SelectEmployeeDynamicByID", OpusAppVer.Opus60, 1077, "", OpusAppVer.Opus62, 1500);
@@ -459,7 +456,7 @@ namespace OPUS.DataAccess
         /// This is the list form for patients. The patient list comes first, then the address,
         /// phone, dental patient and image tables, in that order, each only when its flag is 1.
         /// </summary>
-        [OpusDB("SelectPatientDynamic", 350, OpusAppVer.Opus60, 0, OpusBuild.MaxValue, OpusAppVer.Opus62, 1500)]
+        [OpusDB("SelectPatientDynamic", 350, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP SelectPatientDynamic1500()
         {
             SP oSP = new SP("SelectPatientDynamic", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1500);
@@ -507,7 +504,7 @@ namespace OPUS.DataAccess
         /// optional one appears only when its flag is set, so the header comment lists fewer tables
         /// than can be returned.
         /// </summary>
-        [OpusDB("SelectPatientDynamicByID", 390, OpusAppVer.Opus60, 0, OpusBuild.MaxValue, OpusAppVer.Opus62, 1500)]
+        [OpusDB("SelectPatientDynamicByID", 390, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP SelectPatientDynamicByID1500()
         {
             SP oSP = new SP("SelectPatientDynamicByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1500);
@@ -572,7 +569,7 @@ namespace OPUS.DataAccess
         /// phone when requested. Type code 8 in both calls must match the code the address and
         /// phone procedures use for these offices.
         /// </summary>
-        [OpusDB("SelectSocialInsuranceOfficeDynamic", 2485, OpusAppVer.Opus60, 0, OpusBuild.MaxValue, OpusAppVer.Opus62, 1500)]
+        [OpusDB("SelectSocialInsuranceOfficeDynamic", 2485, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP SelectSocialInsuranceOfficeDynamic1500()
         {
             SP oSP = new SP("SelectSocialInsuranceOfficeDynamic", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1500);
@@ -605,7 +602,7 @@ namespace OPUS.DataAccess
         /// ActorID has no default and must always be passed. The leading newline and trailing tabs
         /// in the text do not change the procedure.
         /// </summary>
-        [OpusDB("SelectSocialInsuranceOfficeDynamicByID", 2486, OpusAppVer.Opus60, 0, OpusBuild.MaxValue, OpusAppVer.Opus62, 1500)]
+        [OpusDB("SelectSocialInsuranceOfficeDynamicByID", 2486, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP SelectSocialInsuranceOfficeDynamicByID1500()
         {
             SP oSP = new SP("SelectSocialInsuranceOfficeDynamicByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1500);
@@ -647,7 +644,7 @@ namespace OPUS.DataAccess
         /// address and phone procedures. Optional tables follow the main list in the order address,
         /// then phone.
         /// </summary>
-        [OpusDB("SelectSocialInsuranceDynamic", 2513, OpusAppVer.Opus60, 0, OpusBuild.MaxValue, OpusAppVer.Opus62, 1500)]
+        [OpusDB("SelectSocialInsuranceDynamic", 2513, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP SelectSocialInsuranceDynamic1500()
         {
             SP oSP = new SP("SelectSocialInsuranceDynamic", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1500);

@@ -4,7 +4,7 @@ using System.Linq;
 
 namespace OPUS.DataAccess
 {
-    internal class OpusSP
+    internal partial class OpusSP
     {
         [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2415, OpusBuild.None, OpusAppVer.Opus71, 2446)]
         public SP SearchFreeWorkPeriodsBELSAVEL2446()

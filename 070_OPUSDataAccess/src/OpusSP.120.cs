@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
 	internal partial class OpusSP
 	{
 		// --[ InsertBooking ] 2007-05-28 11:25-----------------------------------------------
-		[OpusDB("InsertBooking", 1810, OpusAppVer.Opus71, 1945, OpusBuild.All, OpusAppVer.Opus71, 2584)] 
+		[OpusDB("InsertBooking", 1810, OpusAppVer.Opus71, 1945, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2584)] 
 		public SP InsertBooking2584()
 		{
 			// The SP carries the procedure name, the release and build it upgrades from (Opus71,
@@ -114,7 +114,7 @@ namespace OPUS.DataAccess
 		}
 
 		// --[ InsertBooking ] 2007-08-14 13:25-----------------------------------------------
-		[OpusDB("InsertBooking", 1810, OpusAppVer.Opus71, 2584, OpusBuild.All, OpusAppVer.Opus71, 2598)] 
+		[OpusDB("InsertBooking", 1810, OpusAppVer.Opus71, 2584, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2598)] 
 		public SP InsertBooking2598()
 		{
 			// This script takes InsertBooking from build 2584 to build 2598. It must stay in step
@@ -209,7 +209,7 @@ namespace OPUS.DataAccess
 
 
 		// --[ UpdateBooking ] 2004-03-16 12:16-----------------------------------------------
-		[OpusDB("UpdateBooking", 1820, OpusAppVer.Opus60, 1526, OpusBuild.All, OpusAppVer.Opus62, 1679)]
+		[OpusDB("UpdateBooking", 1820, OpusAppVer.Opus60, 1526, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1679)]
 		public SP UpdateBooking1679()
 		{
 			// The from and to releases here pair Opus60 and Opus62 around build 1526.
@@ -295,7 +295,7 @@ namespace OPUS.DataAccess
 		}
 
 		// --[ UpdateBooking ] 2006-07-18 16:41-----------------------------------------------
-		[OpusDB("UpdateBooking", 1820, OpusAppVer.Opus62, 1679, OpusBuild.All, OpusAppVer.Opus71, 1945)]
+		[OpusDB("UpdateBooking", 1820, OpusAppVer.Opus62, 1679, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1945)]
 		public SP UpdateBooking1945()
 		{
 			// This version adds SMSReminder to the parameters and to the BookingObject update.
@@ -373,7 +373,7 @@ namespace OPUS.DataAccess
 		}
 
 		// --[ UpdateBooking ] 2006-09-18 13:41-----------------------------------------------
-		[OpusDB("UpdateBooking", 1820, OpusAppVer.Opus71, 1945, OpusBuild.All, OpusAppVer.Opus71, 2061)]
+		[OpusDB("UpdateBooking", 1820, OpusAppVer.Opus71, 1945, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2061)]
 		public SP UpdateBooking2061()
 		{
 			// This takes UpdateBooking from build 1945 to 2061 within Opus71.
@@ -456,7 +456,7 @@ namespace OPUS.DataAccess
 		}
 
 		// --[ UpdateBooking ] 2007-08-14 13:46-----------------------------------------------
-		[OpusDB("UpdateBooking", 1820, OpusAppVer.Opus71, 2061, OpusBuild.All, OpusAppVer.Opus71, 2598)]
+		[OpusDB("UpdateBooking", 1820, OpusAppVer.Opus71, 2061, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2598)]
 		public SP UpdateBooking2598()
 		{
 			// This takes UpdateBooking from build 2061 to 2598.
@@ -544,7 +544,7 @@ namespace OPUS.DataAccess
 		}
 
 		// --[ InsertPreblock ] 2004-03-13 16:16-----------------------------------------------
-		[OpusDB("InsertPreblock", 2656, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1526)] 
+		[OpusDB("InsertPreblock", 2656, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1526)] 
 		public SP InsertPreblock1526()
 		{
 			// The from build is 0 for the InsertPreblock script, which matches the attribute

@@ -1,7 +1,6 @@
 #region Using directives
 
 using OPUS.BusinessLogic;
-using OPUS.Globals;
 using OPUS.Main;
 using Microsoft.SqlServer.Management.Smo;
 
@@ -12,20 +11,19 @@ namespace OPUS.DataAccess {
 	/// <summary>
 	/// Samlar alla stored procedures, och versionerar dem
 	/// </summary>
-	internal class OpusSP {
+	internal partial class OpusSP {
 		/// <summary>
 		/// Every method rebuilds this field from an empty string before filling it, so each
 		/// returned SP carries only its own procedure text. Methods must not rely on what another
 		/// method left here.
 		/// </summary>
-		private string _commandLine;
 
 		/// <summary>
 		/// The version and build pairs in the attribute chain from one definition to the next. Here
 		/// the second pair, Opus62 1631, is the first pair of InsertPreblock2468. Keep the ranges
 		/// meeting end to start when a new definition is added.
 		/// </summary>
-		[OpusDB("InsertPreblock", 2656, OpusAppVer.Opus62, 1526, OpusBuild.All, OpusAppVer.Opus62, 1631)]
+		[OpusDB("InsertPreblock", 2656, OpusAppVer.Opus62, 1526, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1631)]
 		public SP InsertPreblock1631() {
 			// The constructor arguments repeat the version and build values of the attribute
 			// above. Change both together, or the SP object and its attribute will describe
@@ -79,7 +77,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB("InsertPreblock", 2656, OpusAppVer.Opus62, 1631, OpusBuild.All, OpusAppVer.Opus71, 2468)]
+		[OpusDB("InsertPreblock", 2656, OpusAppVer.Opus62, 1631, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2468)]
 		 public SP InsertPreblock2468() {
 			SP retVal = new SP("InsertPreblock", OpusAppVer.Opus62, 1631, "", OpusAppVer.Opus71, 2468);
 			_commandLine = "";
@@ -130,7 +128,7 @@ namespace OPUS.DataAccess {
 		/// CreatedInWorkScheduleMode, Deleted_ID or Business_ID, so those columns keep their stored
 		/// values under this range.
 		/// </summary>
-		[OpusDB("UpdatePreblock", 2657, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1526)]
+		[OpusDB("UpdatePreblock", 2657, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1526)]
 		public SP UpdatePreblock1526() {
 			SP retVal = new SP("UpdatePreblock", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1526);
 			_commandLine = "";
@@ -184,7 +182,7 @@ namespace OPUS.DataAccess {
 		/// This definition adds CreatedInWorkScheduleMode, Deleted_ID and Business_ID to both the
 		/// parameters and the SET list, matching the InsertPreblock definition for the same range.
 		/// </summary>
-		[OpusDB("UpdatePreblock", 2657, OpusAppVer.Opus62, 1526, OpusBuild.All, OpusAppVer.Opus62, 1631)]
+		[OpusDB("UpdatePreblock", 2657, OpusAppVer.Opus62, 1526, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1631)]
 		public SP UpdatePreblock1631() {
 			SP retVal = new SP("UpdatePreblock", OpusAppVer.Opus62, 1526, "", OpusAppVer.Opus62, 1631);
 			_commandLine = "";
@@ -235,7 +233,7 @@ namespace OPUS.DataAccess {
 		/// This is the same as UpdatePreblock1631 plus Parent_PreblockID, matching
 		/// InsertPreblock2468 for the same range.
 		/// </summary>
-		[OpusDB("UpdatePreblock", 2657, OpusAppVer.Opus62, 1631, OpusBuild.All, OpusAppVer.Opus71, 2468)]
+		[OpusDB("UpdatePreblock", 2657, OpusAppVer.Opus62, 1631, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2468)]
 		public SP UpdatePreblock2468() {
 			SP retVal = new SP("UpdatePreblock", OpusAppVer.Opus62, 1631, "", OpusAppVer.Opus71, 2468);
 			_commandLine = "";
@@ -286,7 +284,7 @@ namespace OPUS.DataAccess {
 		/// The work period columns use smalldatetime, which keeps time to the minute. Start and end
 		/// values are rounded to the nearest minute when stored.
 		/// </summary>
-		[OpusDB("InsertWorkPeriod", 2285, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1526)]
+		[OpusDB("InsertWorkPeriod", 2285, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1526)]
 		 public SP InsertWorkPeriod1526 () {
 			SP retVal = new SP("InsertWorkPeriod", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1526);
 			_commandLine = "";
@@ -336,7 +334,7 @@ namespace OPUS.DataAccess {
 		/// Created is not a parameter here, so an update never changes the creation time set by
 		/// InsertWorkPeriod.
 		/// </summary>
-		[OpusDB("UpdateWorkPeriod", 2286, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1526)]
+		[OpusDB("UpdateWorkPeriod", 2286, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1526)]
 		 public SP UpdateWorkPeriod1526() {
 			SP retVal = new SP("UpdateWorkPeriod", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1526);
 			_commandLine = "";

@@ -1,7 +1,6 @@
 using System;
 using System.Data.SqlClient;
 using OPUS.BusinessLogic;
-using OPUS.DataTransferObjects;
 using System.Data.SqlTypes;
 
 namespace OPUS.DataAccess
@@ -10,7 +9,7 @@ namespace OPUS.DataAccess
     /// Holds the text for all stored procs
     /// The interface between the .NET Tier and the OPUS Persistens tier
     /// </summary>
-    class OpusSP
+    partial class OpusSP
     {
     
         /// <summary>
@@ -18,14 +17,13 @@ namespace OPUS.DataAccess
         /// string before building its script, or the new script would be appended to the text left
         /// by the previous call.
         /// </summary>
-        private string _commandLine;
 
         /// <summary>
         /// Covers UpdatePatientNo from Opus70 build 1782 up to Opus71 build 1835. The version and
         /// build pairs here must match the ones passed to the SP constructor below, so the
         /// attribute and the returned SP describe the same range.
         /// </summary>
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus70, 1782, OPUS.Main.OpusBuild.DBSP, OpusAppVer.Opus71, 1835)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus70, 1782, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1835)]
         public SP UpdatePatientNo1835()
         {
             // The from and to pairs repeat the attribute values. Change both together when the
@@ -128,7 +126,7 @@ namespace OPUS.DataAccess
         /// Next range for UpdatePatientNo, from Opus71 build 1835 to build 1998. It starts where
         /// UpdatePatientNo1835 ends, so the two ranges chain without a gap.
         /// </summary>
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 1835, OPUS.Main.OpusBuild.DBSP, OpusAppVer.Opus71, 1998)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 1835, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1998)]
         public SP UpdatePatientNo1998()
         {
             SP sp = new SP("UpdatePatientNo", OpusAppVer.Opus71, 1835, "", OpusAppVer.Opus71, 1998);
@@ -221,7 +219,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Range from Opus71 build 1998 to build 2475. It continues from UpdatePatientNo1998.
         /// </summary>
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 1998, OPUS.Main.OpusBuild.DBSP, OpusAppVer.Opus71, 2475)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 1998, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2475)]
         public SP UpdatePatientNo2475()
         {
             SP sp = new SP("UpdatePatientNo", OpusAppVer.Opus71, 1998, "", OpusAppVer.Opus71, 2475);

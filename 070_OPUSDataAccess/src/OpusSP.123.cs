@@ -6,7 +6,7 @@ namespace OPUS.DataAccess {
 		/// before it, and its ending version (1870) is where the next one starts. A new version
 		/// must keep this chain unbroken, from the previous end to the new end.
 		/// </summary>
-		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,1825,OpusBuild.GKSE,OpusAppVer.Opus71,1870)]
+		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,1825,OPUS.Main.OpusBuild.Sweden,OpusAppVer.Opus71,1870)]
 		public SP InsertPatientSe1870() {
 			// The version pair passed here repeats the one in the attribute above. The two must be
 			// changed together.
@@ -125,7 +125,7 @@ namespace OPUS.DataAccess {
 		/// <summary>
 		/// This script continues the chain from 1870, where the previous one ended, up to 2010.
 		/// </summary>
-		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,1870,OpusBuild.GKSE,OpusAppVer.Opus71,2010)]
+		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,1870,OPUS.Main.OpusBuild.Sweden,OpusAppVer.Opus71,2010)]
 		public SP InsertPatientSe2010() {
 			SP sp = new SP("InsertPatientSe",OpusAppVer.Opus71,1870, "",OpusAppVer.Opus71,2010);
 			System.Text.StringBuilder cmd = new System.Text.StringBuilder();
@@ -231,7 +231,7 @@ namespace OPUS.DataAccess {
 		/// <summary>
 		/// This script continues the chain from 2010 up to 2033.
 		/// </summary>
-		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,2010,OpusBuild.GKSE,OpusAppVer.Opus71,2033)]
+		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,2010,OPUS.Main.OpusBuild.Sweden,OpusAppVer.Opus71,2033)]
 		public SP InsertPatientSe2033() {
 			SP sp=new SP("InsertPatientSe",OpusAppVer.Opus71,2010, "",OpusAppVer.Opus71,2033);
 			System.Text.StringBuilder cmd=new System.Text.StringBuilder();
@@ -343,7 +343,7 @@ namespace OPUS.DataAccess {
 		/// <summary>
 		/// This script continues the chain from 2033 up to 2090.
 		/// </summary>
-		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,2033,OpusBuild.GKSE,OpusAppVer.Opus71,2090)]
+		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,2033,OPUS.Main.OpusBuild.Sweden,OpusAppVer.Opus71,2090)]
 		public SP InsertPatientSe2090() {
 			SP sp=new SP("InsertPatientSe",OpusAppVer.Opus71,2033, "",OpusAppVer.Opus71,2090);
 			System.Text.StringBuilder cmd=new System.Text.StringBuilder();
@@ -455,7 +455,7 @@ namespace OPUS.DataAccess {
 		/// <summary>
 		/// This script continues the chain from 2090 up to 2240.
 		/// </summary>
-		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,2090,OpusBuild.GKSE,OpusAppVer.Opus71,2240)]
+		[OpusDB("InsertPatientSe",486,OpusAppVer.Opus71,2090,OPUS.Main.OpusBuild.Sweden,OpusAppVer.Opus71,2240)]
 		public SP InsertPatientSe2240() {
 			SP sp=new SP("InsertPatientSe",OpusAppVer.Opus71,2090, "",OpusAppVer.Opus71,2240);
 			System.Text.StringBuilder cmd=new System.Text.StringBuilder();

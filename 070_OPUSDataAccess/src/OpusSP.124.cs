@@ -10,16 +10,15 @@ namespace OPUS.DataAccess
     /// share the _commandLine field, so a script is only valid until the next method call
     /// overwrites it.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
-        private string _commandLine;
 
         /// <summary>
         /// The release range in the attribute repeats the values passed to the SP constructor
         /// below. Keep the two in step when adding a version, so that each script ends where the
         /// next one starts.
         /// </summary>
-        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus60, 0, OpusBuild.Opus71, OpusAppVer.Opus62, 1527)]
+        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1527)]
         public SP UpdatePatientSe1527()
         {
             // The arguments are the name, the start release and build, an empty string, and the
@@ -88,7 +87,7 @@ namespace OPUS.DataAccess
         /// Added certificate number
         /// </summary>
         /// <returns></returns>
-        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus62, 1527, OpusBuild.Opus71, OpusAppVer.Opus62, 1638)]
+        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus62, 1527, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1638)]
         public SP UpdatePatientSe1638()
         {
             // This version starts where UpdatePatientSe1527 ends (Opus62, 1527).
@@ -152,7 +151,7 @@ namespace OPUS.DataAccess
             return lSP;
         }
 
-        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus62, 1638, OpusBuild.Opus71, OpusAppVer.Opus62, 1668)]
+        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus62, 1638, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1668)]
         public SP UpdatePatientSe1668()
         {
             // This version starts where UpdatePatientSe1638 ends (Opus62, 1638).
@@ -215,7 +214,7 @@ namespace OPUS.DataAccess
             return lSP;
         }
 
-        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus62, 1668, OpusBuild.Opus71, OpusAppVer.Opus70, 1869)]
+        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus62, 1668, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1869)]
         public SP UpdatePatientSe1869()
         {
             // This version spans a release change: it starts at Opus62 build 1668 and ends at
@@ -285,7 +284,7 @@ namespace OPUS.DataAccess
             return lSP;
         }
 
-        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus70, 1869, OpusBuild.Opus71, OpusAppVer.Opus71, 1825)]
+        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus70, 1869, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1825)]
         public SP UpdatePatientSe1825()
         {
             // This version starts where UpdatePatientSe1869 ends (Opus70, 1869). It ends at
@@ -354,7 +353,7 @@ namespace OPUS.DataAccess
         /// This version adds registration for paediatric care. It takes postal code and birth date
         /// in place of the HasSamordNumber flag, and MainActor is no longer updated.
         /// </summary>
-        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus71, 1825, OpusBuild.Opus71, OpusAppVer.Opus71, 1870)]
+        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus71, 1825, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1870)]
         public SP UpdatePatientSe1870()
         {
             // This version starts where UpdatePatientSe1825 ends (Opus71, 1825).

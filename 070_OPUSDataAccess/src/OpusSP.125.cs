@@ -4,14 +4,11 @@ namespace OPUS.DataAccess
 {
     using System.Xml.Serialization;
     using OPUS;
-    using OPUS.ResourceManager;
     using OPUS.Main;
     using System.Text;
 	using System.Linq;
 
-    using OPUS.Core;
 using OPUS.DataAccess;
-using OPUS.FW;
 
     partial class OpusSP
     {
@@ -19,7 +16,7 @@ using OPUS.FW;
 /// This attribute registers the script as the UpdatePatientSe step that takes the schema from build
 /// 1870 to 2010 under Opus71. The SP constructor below must carry the same from/to pair.
 /// </summary>
-[OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, (short)1870, OpusBuild.OPUS, OpusAppVer.Opus71, (short)2010)]
+[OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, (short)1870, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2010)]
     public SP UpdatePatientSe2010()
     {
         // The from/to build numbers here mirror the attribute above. If they are changed
@@ -205,7 +202,7 @@ using OPUS.FW;
         /// This is the next step in the chain, from build 2010 to 2033. Its start build must equal
         /// the end build of UpdatePatientSe2010 so the versions apply in sequence.
         /// </summary>
-        [OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, (short)2010, OpusBuild.OPUS, OpusAppVer.Opus71, (short)2033)]
+        [OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, (short)2010, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2033)]
     public SP UpdatePatientSe2033()
     {
         SP sp = new SP("UpdatePatientSe", OpusAppVer.Opus71, (short)2010, "", OpusAppVer.Opus71, (short)2033);
@@ -358,7 +355,7 @@ using OPUS.FW;
         sp.CommandLine = s.ToString();
         return sp;
     }
-        [OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, (short)2033, OpusBuild.OPUS, OpusAppVer.Opus71, (short)2090)]
+        [OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, (short)2033, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2090)]
     public SP UpdatePatientSe2090()
     {
         SP sp = new SP("UpdatePatientSe", OpusAppVer.Opus71, (short)2033, "", OpusAppVer.Opus71, (short)2090);

@@ -17,7 +17,7 @@ namespace OPUS.DataAccess
         /// when the range changes, both must be changed together. The script here applies from
         /// Opus71 build 2090 up to Opus71 build 2222.
         /// </summary>
-        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus71, 2090, OpusBuild.Build8,
+        [OpusDB("UpdatePatientSe", 489, OpusAppVer.Opus71, 2090, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus71, 2222)]
         public SP UpdatePatientSe2222()
         {
@@ -186,7 +186,7 @@ namespace OPUS.DataAccess
         /// This version applies from Opus60 build 0 up to Opus62 build 1628, and
         /// InsertExternalUser2159 takes over from build 1628.
         /// </summary>
-        [OpusDB("InsertExternalUser", 1080, OpusAppVer.Opus60, 0, OpusBuild.Empty,
+        [OpusDB("InsertExternalUser", 1080, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1628)]
         public SP InsertExternalUser1628()
         {
@@ -231,7 +231,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertExternalUser", 1080, OpusAppVer.Opus62, 1628, OpusBuild.Empty,
+        [OpusDB("InsertExternalUser", 1080, OpusAppVer.Opus62, 1628, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus71, 2159)]
         public SP InsertExternalUser2159()
         {
@@ -280,7 +280,7 @@ namespace OPUS.DataAccess
         /// This range starts at build 2159, exactly where InsertExternalUser2159 ends, so the three
         /// InsertExternalUser versions form an unbroken chain.
         /// </summary>
-        [OpusDB("InsertExternalUser", 1080, OpusAppVer.Opus71, 2159, OpusBuild.Empty,
+        [OpusDB("InsertExternalUser", 1080, OpusAppVer.Opus71, 2159, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus71, 2949)]
         public SP InsertExternalUser2949()
         {
@@ -340,7 +340,7 @@ namespace OPUS.DataAccess
         /// This is the only version of this procedure shown, covering Opus60 build 0 up to Opus62
         /// build 1628.
         /// </summary>
-        [OpusDB("SelectExternalUserByUser", 1150, OpusAppVer.Opus60, 0, OpusBuild.Empty,
+        [OpusDB("SelectExternalUserByUser", 1150, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1628)]
         public SP SelectExternalUserByUser1628()
         {
@@ -376,7 +376,7 @@ namespace OPUS.DataAccess
         /// This first version returns no PasswordExpires column and is replaced from build 1628 by
         /// SelectExternalUserByUserName2175.
         /// </summary>
-        [OpusDB("SelectExternalUserByUserName", 1160, OpusAppVer.Opus60, 0, OpusBuild.Empty,
+        [OpusDB("SelectExternalUserByUserName", 1160, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1628)]
         public SP SelectExternalUserByUserName1628()
         {
@@ -409,7 +409,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers Opus60 build 0 up to Opus62 build 1628.
         /// </summary>
-        [OpusDB("SelectExternalUserList", 1170, OpusAppVer.Opus60, 0, OpusBuild.Empty,
+        [OpusDB("SelectExternalUserList", 1170, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1628)]
         public SP SelectExternalUserList1628()
         {
@@ -439,7 +439,7 @@ namespace OPUS.DataAccess
         /// This version adds PasswordExpires to the result. It applies from Opus62 build 1628 up to
         /// Opus71 build 2175.
         /// </summary>
-        [OpusDB("SelectExternalUserByUserName", 1160, OpusAppVer.Opus62, 1628, OpusBuild.Empty,
+        [OpusDB("SelectExternalUserByUserName", 1160, OpusAppVer.Opus62, 1628, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus71, 2175)]
         public SP SelectExternalUserByUserName2175()
         {
@@ -473,7 +473,7 @@ namespace OPUS.DataAccess
         /// This version covers Opus60 build 0 up to Opus62 build 1628 and writes no password
         /// history.
         /// </summary>
-        [OpusDB("UpdateExternalUser", 1380, OpusAppVer.Opus60, 0, OpusBuild.Empty,
+        [OpusDB("UpdateExternalUser", 1380, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1628)]
         public SP UpdateExternalUser1628()
         {
@@ -512,7 +512,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdateExternalUser", 1380, OpusAppVer.Opus62, 1628, OpusBuild.Empty,
+        [OpusDB("UpdateExternalUser", 1380, OpusAppVer.Opus62, 1628, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus71, 2159)]
         public SP UpdateExternalUser2159()
         {
@@ -555,7 +555,7 @@ namespace OPUS.DataAccess
         /// This range continues from build 2159, where UpdateExternalUser2159 ends, and applies up
         /// to Opus71 build 2949.
         /// </summary>
-        [OpusDB("UpdateExternalUser", 1380, OpusAppVer.Opus71, 2159, OpusBuild.Empty,
+        [OpusDB("UpdateExternalUser", 1380, OpusAppVer.Opus71, 2159, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus71, 2949)]
         public SP UpdateExternalUser2949()
         {
@@ -614,7 +614,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers Opus60 build 0 up to Opus62 build 1628.
         /// </summary>
-        [OpusDB("InsertUser", 830, OpusAppVer.Opus60, 0, OpusBuild.Empty,
+        [OpusDB("InsertUser", 830, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1628)]
         public SP InsertUser1628()
         {
@@ -648,7 +648,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertUser", 830, OpusAppVer.Opus62, 1628, OpusBuild.Empty,
+        [OpusDB("InsertUser", 830, OpusAppVer.Opus62, 1628, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1693)]
         public SP InsertUser1693()
         {

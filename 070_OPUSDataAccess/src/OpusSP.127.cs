@@ -4,7 +4,7 @@ namespace OPUS.DataAccess
 
     internal partial class OpusSP
     {
-        [OpusDB("InsertUser", 0x33e, OpusAppVer.Opus62, 0x69d, OpusBuild.BuildMax, OpusAppVer.Opus71, 0x953)]
+        [OpusDB("InsertUser", 0x33e, OpusAppVer.Opus62, 0x69d, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0x953)]
         public SP InsertUser2387()
         {
             // The version bounds passed here repeat the ones in the OpusDB attribute above and
@@ -53,7 +53,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertUser", 0x33e, OpusAppVer.Opus71, 0x953, OpusBuild.BuildMax, OpusAppVer.Opus71, 0xa17)]
+        [OpusDB("InsertUser", 0x33e, OpusAppVer.Opus71, 0x953, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xa17)]
         public SP InsertUser2583()
         {
             // The start bound here equals the end bound of InsertUser2387, and the end bound 0xa17
@@ -99,7 +99,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertUser", 0x33e, OpusAppVer.Opus71, 0xa17, OpusBuild.BuildMax, OpusAppVer.Opus71, 0xba9)]
+        [OpusDB("InsertUser", 0x33e, OpusAppVer.Opus71, 0xa17, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xba9)]
         public SP InsertUser2985()
         {
             SP sp = new SP("InsertUser", OpusAppVer.Opus71, 0xa17, "", OpusAppVer.Opus71, 0xba9);
@@ -137,7 +137,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertUser", 0x33e, OpusAppVer.Opus71, 0xba9, OpusBuild.BuildMax, OpusAppVer.Opus71, 0xbb4)]
+        [OpusDB("InsertUser", 0x33e, OpusAppVer.Opus71, 0xba9, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xbb4)]
         public SP InsertUser2996()
         {
             // This is the last InsertUser entry shown. Its start bound, Opus71/0xba9, equals the
@@ -181,7 +181,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus60, 0, OpusBuild.BuildMax, OpusAppVer.Opus62, 0x65c)]
+        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 0x65c)]
         public SP UpdateUser1628()
         {
             // This is the first UpdateUser entry, starting at Opus60 with 0. Its end,
@@ -238,7 +238,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus62, 0x65c, OpusBuild.BuildMax, OpusAppVer.Opus62, 0x69d)]
+        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus62, 0x65c, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 0x69d)]
         public SP UpdateUser1693()
         {
             // The bounds run from Opus62/0x65c to Opus62/0x69d, directly after UpdateUser1628 and
@@ -282,7 +282,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus62, 0x69d, OpusBuild.BuildMax, OpusAppVer.Opus71, 0x953)]
+        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus62, 0x69d, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0x953)]
         public SP UpdateUser2387()
         {
             // This entry ends at Opus71/0x953, matching the start of UpdateUser2583.
@@ -330,7 +330,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus71, 0x953, OpusBuild.BuildMax, OpusAppVer.Opus71, 0xa17)]
+        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus71, 0x953, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xa17)]
         public SP UpdateUser2583()
         {
             // The bounds must equal the attribute above; the end, 0xa17, is where UpdateUser2985
@@ -383,7 +383,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus71, 0xa17, OpusBuild.BuildMax, OpusAppVer.Opus71, 0xba9)]
+        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus71, 0xa17, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xba9)]
         public SP UpdateUser2985()
         {
             // This entry covers Opus71/0xa17 up to 0xba9, where UpdateUser2996 takes over.
@@ -435,7 +435,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus71, 0xba9, OpusBuild.BuildMax, OpusAppVer.Opus71, 0xbb4)]
+        [OpusDB("UpdateUser", 0x58c, OpusAppVer.Opus71, 0xba9, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xbb4)]
         public SP UpdateUser2996()
         {
             // This is the last UpdateUser entry shown; its start matches the end of
@@ -491,7 +491,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus60, 0, OpusBuild.BuildMax, OpusAppVer.Opus62, 0x65c)]
+        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 0x65c)]
         public SP SelectUserList1628()
         {
             // This is the first SelectUserList entry, starting at Opus60 with 0 and ending at
@@ -512,7 +512,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus62, 0x65c, OpusBuild.BuildMax, OpusAppVer.Opus62, 0x69d)]
+        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus62, 0x65c, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 0x69d)]
         public SP SelectUserList1693()
         {
             // This version differs from SelectUserList1628 only by also returning
@@ -530,7 +530,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus71, 0x873, OpusBuild.BuildMax, OpusAppVer.Opus71, 0x953)]
+        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus71, 0x873, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0x953)]
         public SP SelectUserList2387()
         {
             // This entry starts at Opus71/0x873, not at the end bound of SelectUserList1693, and
@@ -570,7 +570,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus71, 0x953, OpusBuild.BuildMax, OpusAppVer.Opus71, 0xa17)]
+        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus71, 0x953, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xa17)]
         public SP SelectUserList2583()
         {
             // The bounds run from Opus71/0x953 to 0xa17, directly after SelectUserList2387.
@@ -604,7 +604,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus71, 0xa17, OpusBuild.BuildMax, OpusAppVer.Opus71, 0xba9)]
+        [OpusDB("SelectUserList", 0x53c, OpusAppVer.Opus71, 0xa17, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xba9)]
         public SP SelectUserList2985()
         {
             // This entry covers Opus71/0xa17 to 0xba9, the same range as InsertUser2985 and

@@ -7,9 +7,8 @@ using System.Windows.Forms;
 
 namespace OPUS.DataAccess
 {
-	internal class OpusSP 
+	internal partial class OpusSP 
 	{
-		private string _commandLine;
 
         #region Users
 
@@ -19,7 +18,7 @@ namespace OPUS.DataAccess
         /// for the same procedure ends, so a window changed here must also be changed in the
         /// neighbouring version.
         /// </summary>
-        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus60, (short) 0, OpusBuild.MaxValue, OpusAppVer.Opus62, (short) 1628)]
+        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1628)]
         public SP SelectUserByID1628()
         {
             SP aSP =new SP("SelectUserByID", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1628);
@@ -49,7 +48,7 @@ namespace OPUS.DataAccess
         /// This version adds ForceUpdatePassword at the end of the column list. It starts at build
         /// 1628, where SelectUserByID1628 stops.
         /// </summary>
-        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus62, (short) 1628, OpusBuild.MaxValue, OpusAppVer.Opus62, (short) 1693)]
+        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus62, (short) 1628, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1693)]
         public SP SelectUserByID1693()
         {
             SP aSP =new SP("SelectUserByID", OpusAppVer.Opus62, (short) 1628, "", OpusAppVer.Opus62, (short) 1693);
@@ -71,7 +70,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds Expires and ExpiryDate.
         /// </summary>
-        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus62, (short) 1693, OpusBuild.MaxValue, OpusAppVer.Opus71, (short) 2387)]
+        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus62, (short) 1693, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 2387)]
         public SP SelectUserByID2387()
         {
             SP aSP =new SP("SelectUserByID", OpusAppVer.Opus62, (short) 1693, "", OpusAppVer.Opus71, (short) 2387);
@@ -96,7 +95,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds UsePKILogin and the two Eprescription columns.
         /// </summary>
-        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus71, (short) 2387, OpusBuild.MaxValue, OpusAppVer.Opus71, (short) 2583)]
+        [OpusDB("SelectUserByID", (short) 650, OpusAppVer.Opus71, (short) 2387, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 2583)]
         public SP SelectUserByID2583()
         {
             SP aSP =new SP("SelectUserByID", OpusAppVer.Opus71, (short) 2387, "", OpusAppVer.Opus71, (short) 2583);
@@ -125,7 +124,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds AnonymizedTimebook.
         /// </summary>
-        [OpusDB("SelectUserByID", (short)650, OpusAppVer.Opus71, (short)2583, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2985)]
+        [OpusDB("SelectUserByID", (short)650, OpusAppVer.Opus71, (short)2583, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2985)]
         public SP SelectUserByID2985()
         {
             SP aSP =new SP("SelectUserByID", OpusAppVer.Opus71, (short)2583, "", OpusAppVer.Opus71, (short)2985);
@@ -152,7 +151,7 @@ namespace OPUS.DataAccess
         /// This version adds SFMAdmin. The window ends at build 2996, the same build at which
         /// SelectUserList3062 starts.
         /// </summary>
-        [OpusDB("SelectUserByID", (short)650, OpusAppVer.Opus71, (short)2985, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2996)]
+        [OpusDB("SelectUserByID", (short)650, OpusAppVer.Opus71, (short)2985, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2996)]
         public SP SelectUserByID2996()
         {
             SP aSP = new SP("SelectUserByID", OpusAppVer.Opus71, (short)2985, "", OpusAppVer.Opus71, (short)2996);
@@ -184,7 +183,7 @@ namespace OPUS.DataAccess
         /// This lists every access group, sorted by UserGroupName, with no filter. An empty table
         /// gives an empty result set.
         /// </summary>
-        [OpusDB("SelectUserGroupList", (short)1320, OpusAppVer.Opus60, (short)0, OpusBuild.MaxValue, OpusAppVer.Opus62, (short)1642)]
+        [OpusDB("SelectUserGroupList", (short)1320, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short)1642)]
         public SP SelectUserGroupList1642()
         {
 		
@@ -210,7 +209,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("SelectUserGroupById", (short) 1310, OpusAppVer.Opus60, (short) 0, OpusBuild.MaxValue, OpusAppVer.Opus62, (short) 1642)]
+        [OpusDB("SelectUserGroupById", (short) 1310, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1642)]
         public SP SelectUserGroupById1642()
         {
             SP aSP =new SP("SelectUserGroupById", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1642);
@@ -241,7 +240,7 @@ namespace OPUS.DataAccess
         /// This returns every user, sorted by Username, with the same columns that
         /// SelectUserByUsername2175 returns.
         /// </summary>
-        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus62, (short)1693, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2145)]
+        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus62, (short)1693, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2145)]
         public SP SelectUserList2145()
         {
             SP aSP =new SP("SelectUserList", OpusAppVer.Opus62, (short) 1693, "", OpusAppVer.Opus71, (short) 2145);
@@ -262,7 +261,7 @@ namespace OPUS.DataAccess
         /// From this version on, users with IsOnlineBooking set are left out unless the caller asks
         /// for them.
         /// </summary>
-        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus71, (short)2145, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2163)]
+        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus71, (short)2145, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2163)]
         public SP SelectUserList2163()
         {
             SP aSP = new SP("SelectUserList", OpusAppVer.Opus71, (short)2145, "", OpusAppVer.Opus71, (short)2163);
@@ -306,7 +305,7 @@ namespace OPUS.DataAccess
         /// This version adds UsePKILogin, the Eprescription columns, AnonymizedTimebook and
         /// SFMAdmin. It has the same window as SelectUserByUsername2996 and SelectUserByID2996.
         /// </summary>
-        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus71, (short)2985, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2996)]
+        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus71, (short)2985, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2996)]
         public SP SelectUserList2996()
         {
             SP aSP = new SP("SelectUserList", OpusAppVer.Opus71, (short)2985, "", OpusAppVer.Opus71, (short)2996);
@@ -347,7 +346,7 @@ namespace OPUS.DataAccess
         /// collation, so SfmAdmin here and SFMAdmin in the other procedures refer to the same
         /// column only when that collation is case-insensitive.
         /// </summary>
-        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus71, (short)2996, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)3062)]
+        [OpusDB("SelectUserList", (short)1340, OpusAppVer.Opus71, (short)2996, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)3062)]
         public SP SelectUserList3062()
         {
             SP aSP = new SP("SelectUserList", OpusAppVer.Opus71, (short)2996, "", OpusAppVer.Opus71, (short)3062);
@@ -388,7 +387,7 @@ namespace OPUS.DataAccess
         /// This is the lookup by login name, with the same column list as SelectUserByID1628. Both
         /// procedures change together at build 1628.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short) 1300, OpusAppVer.Opus60, (short) 0, OpusBuild.MaxValue, OpusAppVer.Opus62, (short) 1628)]
+        [OpusDB("SelectUserByUsername", (short) 1300, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1628)]
         public SP SelectUserByUsername1628()
         {
             SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1628);	
@@ -415,7 +414,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds ForceUpdatePassword.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus62, (short)1628, OpusBuild.MaxValue, OpusAppVer.Opus62, (short)1693)]
+        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus62, (short)1628, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short)1693)]
         public SP SelectUserByUsername1693()
         {
             SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus62, (short) 1628, "", OpusAppVer.Opus62, (short) 1693);	
@@ -439,7 +438,7 @@ namespace OPUS.DataAccess
         /// procedure's versions begin to differ from SelectUserByID, which has no version boundary
         /// at 2175.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus62, (short)1693, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2175)]
+        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus62, (short)1693, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2175)]
         public SP SelectUserByUsername2175()
         {
             SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus62, (short) 1693, "", OpusAppVer.Opus71, (short) 2175);	
@@ -461,7 +460,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds UsePKILogin only. The Eprescription columns come one version later.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2175, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2387)]
+        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2175, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2387)]
         public SP SelectUserByUsername2387()
         {
             SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus71, (short) 2175, "", OpusAppVer.Opus71, (short) 2387);	
@@ -484,7 +483,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds EprescriptionAssistant and EprescriptionPrescriber.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2387, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2583)]
+        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2387, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2583)]
         public SP SelectUserByUsername2583()
         {
             SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus71, (short) 2387, "", OpusAppVer.Opus71, (short) 2583);	
@@ -510,7 +509,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds AnonymizedTimebook.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2583, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2985)]
+        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2583, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2985)]
         public SP SelectUserByUsername2985()
         {
             SP aSP =new SP("SelectUserByUsername", OpusAppVer.Opus71, (short) 2583, "", OpusAppVer.Opus71, (short) 2985);	
@@ -535,7 +534,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version adds SFMAdmin, keeping the column list in step with SelectUserByID2996.
         /// </summary>
-        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2985, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2996)]
+        [OpusDB("SelectUserByUsername", (short)1300, OpusAppVer.Opus71, (short)2985, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2996)]
         public SP SelectUserByUsername2996()
         {
             SP aSP = new SP("SelectUserByUsername", OpusAppVer.Opus71, (short)2985, "", OpusAppVer.Opus71, (short)2996);
@@ -560,7 +559,7 @@ namespace OPUS.DataAccess
         /// This is an optimistic update. The row changes only if both the GUID and the timestamp
         /// the caller read still match.
         /// </summary>
-        [OpusDB("UpdateUserGroup", (short)1430, OpusAppVer.Opus60, (short)0, OpusBuild.MaxValue, OpusAppVer.Opus62, (short)1642)]
+        [OpusDB("UpdateUserGroup", (short)1430, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short)1642)]
         public SP UpdateUserGroup1642()
         {
             SP aSP =new SP("UpdateUserGroup", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1642);
@@ -608,7 +607,7 @@ namespace OPUS.DataAccess
         /// parameters. It starts at build 1642, where UpdateUserGroup1642 and the first list and
         /// by-id procedures stop.
         /// </summary>
-        [OpusDB("UpdateUserGroup", (short) 1430, OpusAppVer.Opus62, (short)1642, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2599)]
+        [OpusDB("UpdateUserGroup", (short) 1430, OpusAppVer.Opus62, (short)1642, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2599)]
         public SP UpdateUserGroup2599()
         {
             SP aSP =new SP("UpdateUserGroup", OpusAppVer.Opus62, (short) 1642, "", OpusAppVer.Opus71, (short) 2599);
@@ -654,7 +653,7 @@ namespace OPUS.DataAccess
         /// list because a timestamp column cannot be given an explicit value on insert; the server
         /// fills it.
         /// </summary>
-        [OpusDB("InsertUserGroup", (short) 1120, OpusAppVer.Opus60, (short) 0, OpusBuild.MaxValue, OpusAppVer.Opus62, (short) 1642)]
+        [OpusDB("InsertUserGroup", (short) 1120, OpusAppVer.Opus60, (short) 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, (short) 1642)]
         public SP InsertUserGroup1642()
         {
             SP aSP =new SP("InsertUserGroup", OpusAppVer.Opus60, (short) 0, "", OpusAppVer.Opus62, (short) 1642);
@@ -697,7 +696,7 @@ namespace OPUS.DataAccess
         /// This version adds Expires and ExpiryDate, matching UpdateUserGroup2599. Both procedures
         /// share the window from 1642 to 2599.
         /// </summary>
-        [OpusDB("InsertUserGroup", (short) 1120, OpusAppVer.Opus62, (short)1642, OpusBuild.MaxValue, OpusAppVer.Opus71, (short)2599)]
+        [OpusDB("InsertUserGroup", (short) 1120, OpusAppVer.Opus62, (short)1642, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2599)]
         public SP InsertUserGroup2599()
         {
             SP aSP =new SP("InsertUserGroup", OpusAppVer.Opus62, (short) 1642, "", OpusAppVer.Opus71, (short) 2599);

@@ -1,21 +1,18 @@
 using System;
-using Opus.DataAccess;
-using Opus.DataAccess.DBCustomAttribute;
 using OPUS.Main;
 
 namespace OPUS.DataAccess
 {
-	class OpusSP
+	partial class OpusSP
 	{
-		String _commandLine;
         /// <summary>
         /// The attribute and the SP constructor carry the same name and version pairs; keep them in
         /// step when a new script replaces this one.
         /// </summary>
-        [OpusDB ("InsertRecordTextView", (short)2176, OpusAppVer.Opus60, 1470, OpusBuild.Release, OpusAppVer.Opus70, 1895)]
+        [OpusDB ("InsertRecordTextView", (short)2176, OpusAppVer.Opus60, 1470, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1895)]
 		public SP InsertRecordTextView1895()
 		{
-			SP sp = new SP("InsertRecordTextView", OpusAppVer.Opus60, 1470, "", OpusBuild.Release, OpusAppVer.Opus70, 1895);
+			SP sp = new SP("InsertRecordTextView", OpusAppVer.Opus60, 1470, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1895);
 
 			// _commandLine is a field shared by every method here, so it has to be cleared before
 			// appending or the previous script's text would end up in front of this one.
@@ -85,7 +82,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine=_commandLine;
             return sp;
 		}
-		[OpusDB ("UpdatePasswordActor", (short)5800, OpusAppVer.Opus60, 0, OpusBuild.Release, OpusAppVer.Opus70, 1934)]
+		[OpusDB ("UpdatePasswordActor", (short)5800, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1934)]
 		public SP UpdatePasswordActor1934()
 		{
 			// The start version here is 0, so this script covers everything from Opus60 up to
@@ -128,7 +125,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine=_commandLine;
             return sp;
 		}
-		[OpusDB ("GetRegSetting", (short)100, OpusAppVer.Opus60, 0, OpusBuild.Release, OpusAppVer.Opus71, 2471)]
+		[OpusDB ("GetRegSetting", (short)100, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2471)]
 		public SP GetRegSetting2471()
 		{
 			// This and GetRegSettingGroup end at Opus71 but at different builds (2471 and 2134).
@@ -195,7 +192,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine = _commandLine;
             return sp;
 		}
-		[OpusDB ("GetRegSettingGroup", (short)110, OpusAppVer.Opus60, 0, OpusBuild.Release, OpusAppVer.Opus71, 2134)]
+		[OpusDB ("GetRegSettingGroup", (short)110, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2134)]
 		public SP GetRegSettingGroup2134()
 		{
 			SP sp = new SP("GetRegSettingGroup", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2134);
@@ -270,7 +267,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine=cl;
             return sp;
 		}
-		[OpusDB("SelectUserPermissionList", 1350, OpusAppVer.Opus60, 0, OpusBuild.Release, OpusAppVer.Opus71, 2325)]
+		[OpusDB("SelectUserPermissionList", 1350, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2325)]
 		public SP SelectUserPermissionList2325()
 		{
 			SP sp = new SP("SelectUserPermissionList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2325);
@@ -316,7 +313,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine=_commandLine;
             return sp;
 		}
-		[OpusDB("InsertPayTerminalPhysical", 5904, OpusAppVer.Opus60, 0, OpusBuild.Release, OpusAppVer.Opus71, 2462)]
+		[OpusDB("InsertPayTerminalPhysical", 5904, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2462)]
 		public SP InsertPayTerminalPhysical2462()
 		{
 			// The three InsertPayTerminalPhysical scripts chain their versions. Each one starts at
@@ -354,7 +351,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine = _commandLine;
             return sp;
 		}
-		[OpusDB("InsertPayTerminalPhysical", 5904, OpusAppVer.Opus71, 2462, OpusBuild.Release, OpusAppVer.Opus71, 2570)]
+		[OpusDB("InsertPayTerminalPhysical", 5904, OpusAppVer.Opus71, 2462, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2570)]
 		public SP InsertPayTerminalPhysical2570()
 		{
 			// This version adds @LogFolderPath. Callers from build 2462 onward must pass it,
@@ -388,7 +385,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine = _commandLine;
             return sp;
 		}
-		[OpusDB("InsertPayTerminalPhysical", 5904, OpusAppVer.Opus71, 2570, OpusBuild.Release, OpusAppVer.Opus71, 2963)]
+		[OpusDB("InsertPayTerminalPhysical", 5904, OpusAppVer.Opus71, 2570, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2963)]
 		public SP InsertPayTerminalPhysical2963()
 		{
 			// This version adds @ManualPayment, also without a default. The column lists and the
@@ -423,7 +420,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine = _commandLine;
             return sp;
 		}
-		[OpusDB("UpdatePayTerminalPhysical", 5905, OpusAppVer.Opus60, 0, OpusBuild.Release, OpusAppVer.Opus71, 2462)]
+		[OpusDB("UpdatePayTerminalPhysical", 5905, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2462)]
 		public SP UpdatePayTerminalPhysical2462()
 		{
 			// PTPhysicalID selects the row. Every other column is overwritten, so callers must
@@ -463,7 +460,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine = _commandLine;
             return sp;
 		}
-		[OpusDB("UpdatePayTerminalPhysical", 5905, OpusAppVer.Opus71, 2462, OpusBuild.Release, OpusAppVer.Opus71, 2570)]
+		[OpusDB("UpdatePayTerminalPhysical", 5905, OpusAppVer.Opus71, 2462, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2570)]
 		public SP UpdatePayTerminalPhysical2570()
 		{
 			// This version matches InsertPayTerminalPhysical2570 in range and adds the same
@@ -499,7 +496,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine = _commandLine;
             return sp;
 		}
-		[OpusDB("UpdatePayTerminalPhysical", 5905, OpusAppVer.Opus71, 2570, OpusBuild.Release, OpusAppVer.Opus71, 2963)]
+		[OpusDB("UpdatePayTerminalPhysical", 5905, OpusAppVer.Opus71, 2570, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2963)]
 		public SP UpdatePayTerminalPhysical2963()
 		{
 			// This version matches InsertPayTerminalPhysical2963 and adds @ManualPayment to the

@@ -4,7 +4,6 @@
 
 using System;
 using System.Xml.Serialization;
-using OPUS.BindableCollection;
 using OPUS.Main;
 
 #endregion
@@ -16,13 +15,13 @@ namespace OPUS.DataAccess
     /// Holds one generator method per stored-procedure script. Each method returns an SP that
     /// carries the procedure text as a string.
     /// </summary>
-    internal class OpusSP {
+    internal partial class OpusSP {
         /// <summary>
         /// The attribute ties this method to the procedure name "SearchFreeWorkPeriodsBELSAVEL". Its
         /// version arguments match those passed to the SP constructor below, and the two should be
         /// kept in step when either changes.
         /// </summary>
-        [OpusDBAttribute("SearchFreeWorkPeriodsBELSAVEL",6501,OpusAppVer.Opus71,2469,OpusBuild.NotSpecified,OpusAppVer.Opus71,2482)]
+        [OpusDBAttribute("SearchFreeWorkPeriodsBELSAVEL",6501,OpusAppVer.Opus71,2469,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71,2482)]
         public SP SearchFreeWorkPeriodsBELSAVEL2482()
          { 
          // The description text is stored as it stands. CommandLine receives the full CREATE

@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
 		// The following stored procedures have been modified and created after: OPUS (7.1) 2475	base version.
 		/************************************************************************/
 
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2475,OpusBuild.eRelease,OpusAppVer.Opus71, 2478)]
+		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2475,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2478)]
 		public SP InsertPatientNo2478()
 		{
 			/*
@@ -97,7 +97,7 @@ namespace OPUS.DataAccess
 				/// this value will have to be added as a parameter
 				/// </summary>
 				/// <returns></returns>
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2478,OpusBuild.eRelease,OpusAppVer.Opus71, 2490)]
+		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2478,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2490)]
 		public SP InsertPatientNo2490()
 		{
 			/*
@@ -160,7 +160,7 @@ namespace OPUS.DataAccess
 				/// In this way default value on the table wont give any problems.
 				/// </summary>
 				/// <returns></returns>
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2490,OpusBuild.eRelease,OpusAppVer.Opus71, 2546)]
+		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2490,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2546)]
 		public SP InsertPatientNo2546()
 		{
 			/*
@@ -223,7 +223,7 @@ namespace OPUS.DataAccess
 			/// from the ImportedPRIVILIX (from the PRIVILIX web service call) will get save to the NoPatientActor table every time a Norwegian patient is save/update.
 			/// </summary>
 			/// <returns></returns>
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2546,OpusBuild.eRelease,OpusAppVer.Opus71,2554)]
+		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2546,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71,2554)]
 		public SP InsertPatientNo2554()
 		{
 			/*
@@ -291,7 +291,7 @@ namespace OPUS.DataAccess
 		/// This version runs from 2554 to 2742. Its only change is giving the two school-district
 		/// parameters a NULL default.
 		/// </summary>
-		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2554,OpusBuild.eRelease,OpusAppVer.Opus71, 2742)]
+		[OpusDB("InsertPatientNo",(short)486,OpusAppVer.Opus71,2554,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71, 2742)]
 		public SP InsertPatientNo2742()
 		{
 			/*
@@ -354,7 +354,7 @@ namespace OPUS.DataAccess
         /// and added this value to the insertstatement for the NoPatientActor table.
         /// </summary>
         /// <returns></returns>
-        [OpusDB("InsertPatientNo", (short)486, OpusAppVer.Opus71, 2742, OpusBuild.eRelease, OpusAppVer.Opus71, 2758)]
+        [OpusDB("InsertPatientNo", (short)486, OpusAppVer.Opus71, 2742, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2758)]
         public SP InsertPatientNo2758()
         {
             /*
@@ -423,7 +423,7 @@ namespace OPUS.DataAccess
         /// FreeCardCheckDate default and in the non-empty description passed to SP.
         /// </summary>
         [OpusDB(
-            "InsertPatientNo", (short)486, OpusAppVer.Opus71, 2758, OpusBuild.eRelease, OpusAppVer.Opus71, 2795)]
+            "InsertPatientNo", (short)486, OpusAppVer.Opus71, 2758, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2795)]
         public SP InsertPatientNo2795()
         {
             /*
@@ -487,7 +487,7 @@ namespace OPUS.DataAccess
         /// 1) Added a new parameter called @HasTestNumber
         /// </summary>
         /// <returns></returns>
-        [OpusDB("InsertPatientNo", (short)486, OpusAppVer.Opus71, 2795, OpusBuild.eRelease, OpusAppVer.Opus71, 2810)]
+        [OpusDB("InsertPatientNo", (short)486, OpusAppVer.Opus71, 2795, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2810)]
         public SP InsertPatientNo2810()
         {
             /*

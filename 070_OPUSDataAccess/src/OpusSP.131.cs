@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
 		/// </summary>
 		/// Modules: Patient Register (Pasientregister)
 		/// <returns> The stored procedure </returns>
-		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2810, OpusBuild.Op4Data, OpusAppVer.Opus71, 2874)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2810, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2874)]
 		public SP InsertPatientNo2874()
 		{
 			// The constructor repeats the attribute's starting build (2810) and ending build
@@ -97,7 +97,7 @@ namespace OPUS.DataAccess
 		/// </summary>
 		/// Modules: Patient Register (Pasientregister)
 		/// <returns> The stored procedure </returns>
-		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2874, OpusBuild.Op4Data, OpusAppVer.Opus71, 2941)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2874, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2941)]
 		public SP InsertPatientNo2941()
 		{
 			// The chain continues from 2874, where InsertPatientNo2874 ends, up to 2941. The
@@ -167,7 +167,7 @@ namespace OPUS.DataAccess
 		/// </summary>
 		/// Modules: Patient Register (Pasientregister)
 		/// <returns> The stored procedure </returns>
-		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2941, OpusBuild.Op4Data, OpusAppVer.Opus71, 2957)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2957)]
 		public SP InsertPatientNo2957()
 		{
 			// Starts at 2941, where InsertPatientNo2941 ends, and runs to 2957.
@@ -235,7 +235,7 @@ namespace OPUS.DataAccess
 		/// </summary>
 		/// Modules: Patient Register (Pasientregister)
 		/// <returns> The stored procedure </returns>
-		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2957, OpusBuild.Op4Data, OpusAppVer.Opus71, 2982)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2957, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2982)]
 		public SP InsertPatientNo2982()
 		{
 			// From this version on, the constructor is called without an ending build, while the
@@ -301,7 +301,7 @@ namespace OPUS.DataAccess
 		/// </summary>
 		/// Modules: Patient Register (Pasientregister)
 		/// <returns> The stored procedure </returns>
-		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2982, OpusBuild.Op4Data, OpusAppVer.Opus71, 2987)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2982, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2987)]
 		public SP InsertPatientNo2987()
 		{
 			// Starts at 2982, where InsertPatientNo2982 ends, and runs to 2987.
@@ -383,7 +383,7 @@ namespace OPUS.DataAccess
 		/// </summary>
 		/// Modules: Patient Register (Pasientregister)
 		/// <returns> The stored procedure </returns>
-		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2987, OpusBuild.Op4Data, OpusAppVer.Opus71, 3049)]
+		[OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 2987, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3049)]
 		public SP InsertPatientNo3049()
 		{
 			// Starts at 2987, where InsertPatientNo2987 ends, and runs to 3049.

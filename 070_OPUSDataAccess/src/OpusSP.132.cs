@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// below. The attribute is what the upgrade step reads, and the returned SP carries the
         /// same range with the text.
         /// </summary>
-        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 3049, OpusBuild.Hotfix4, OpusAppVer.Opus71, 3082)]
+        [OpusDB("InsertPatientNo", 486, OpusAppVer.Opus71, 3049, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3082)]
         public SP InsertPatientNo3082()
         {
             // Unlike the UpdatePatientNo builders, this overload takes a description and no
@@ -109,12 +109,12 @@ namespace OPUS.DataAccess
         /// range starts where the previous one ends. A new version should start at the last end
         /// value so that no build is left without a definition.
         /// </summary>
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2475, OpusBuild.Hotfix4, OpusAppVer.Opus71, 2478)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2475, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2478)]
         public SP UpdatePatientNo2478()
         {
             // The empty description and OpusBuild.Undefined are passed positionally. The start and
             // end versions must stay in the same argument slots as in the attribute.
-            var result = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2475, "", OpusBuild.Undefined, OpusAppVer.Opus71, 2478);
+            var result = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2475, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2478);
             _commandLine = "";
             _commandLine += "  CREATE PROCEDURE dbo.UpdatePatientNo\n";
             _commandLine += "\n";
@@ -217,10 +217,10 @@ namespace OPUS.DataAccess
             return result;
         }
 
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2478, OpusBuild.Hotfix4, OpusAppVer.Opus71, 2546)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2478, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2546)]
         public SP UpdatePatientNo2546()
         {
-            var result = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2478, "", OpusBuild.Undefined, OpusAppVer.Opus71, 2546);
+            var result = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2478, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2546);
             _commandLine = "";
             _commandLine += "  CREATE PROCEDURE dbo.UpdatePatientNo\n";
             _commandLine += "\n";
@@ -317,10 +317,10 @@ namespace OPUS.DataAccess
         /// This version adds ImportedFromPRIVILIX, SchoolDistrictArea and SchoolDistrictDescription, and
         /// continues the chain from 2546 to 2742.
         /// </summary>
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2546, OpusBuild.Hotfix4, OpusAppVer.Opus71, 2742)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2546, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2742)]
         public SP UpdatePatientNo2742()
         {
-            var result = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2546, "", OpusBuild.Undefined, OpusAppVer.Opus71, 2742);
+            var result = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2546, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2742);
             _commandLine = "";
             _commandLine += "  CREATE PROCEDURE dbo.UpdatePatientNo\n";
             _commandLine += "\n";
@@ -424,10 +424,10 @@ namespace OPUS.DataAccess
         /// This version adds FreeCardCheckDate after FreePrescriptionCardDate and continues the
         /// chain from 2742 to 2795.
         /// </summary>
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2742, OpusBuild.Hotfix4, OpusAppVer.Opus71, 2795)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2742, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2795)]
         public SP UpdatePatientNo2795()
         {
-            var result = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2742, "", OpusBuild.Undefined, OpusAppVer.Opus71, 2795);
+            var result = new SP("UpdatePatientNo", OpusAppVer.Opus71, 2742, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2795);
             _commandLine = "";
             _commandLine += "  CREATE PROCEDURE dbo.UpdatePatientNo\n";
             _commandLine += "\n";

@@ -2,20 +2,19 @@ using System;
 
 namespace OPUS.DataAccess
 {
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// Each method below resets this field before building its script. The script is built with
         /// += appends, so without the reset it would start with the previous method's text.
         /// </summary>
-        private String _commandLine;
 
         /// <summary>
         /// The last argument, 3049, is also the starting number in the attribute on
         /// UpdatePatientNo3082. That shared number is what links this script to the one that
         /// follows it.
         /// </summary>
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2987, OPUS.Main.OpusBuild.SP, OpusAppVer.Opus71, 3049)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 2987, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3049)]
         public SP UpdatePatientNo3049()
         {
             // The SP object carries only the name and starting numbers. The procedure text is
@@ -159,7 +158,7 @@ namespace OPUS.DataAccess
         /// The starting number 3049 matches the last argument of UpdatePatientNo3049's attribute.
         /// This version is the successor of that script.
         /// </summary>
-        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 3049, OPUS.Main.OpusBuild.SP, OpusAppVer.Opus71, 3082)]
+        [OpusDB("UpdatePatientNo", 489, OpusAppVer.Opus71, 3049, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3082)]
         public SP UpdatePatientNo3082()
         {
             // Unlike UpdatePatientNo3049, this version also passes an ending version and the
@@ -293,10 +292,10 @@ namespace OPUS.DataAccess
         /// The Fi scripts carry OpusBuild.old in their SP constructor, which the NO scripts above
         /// do not.
         /// </summary>
-        [OpusDB("InsertPatientFi", 486, OpusAppVer.Opus60, 1310, OPUS.Main.OpusBuild.SP, OpusAppVer.Opus71, 2683)]
+        [OpusDB("InsertPatientFi", 486, OpusAppVer.Opus60, 1310, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2683)]
         public SP InsertPatientFi2683()
         {
-            SP sp = new SP("InsertPatientFi", OpusAppVer.Opus60, 1310, "", OPUS.Main.OpusBuild.old, OpusAppVer.Opus71, 2683);
+            SP sp = new SP("InsertPatientFi", OpusAppVer.Opus60, 1310, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2683);
             _commandLine = "";
 
             // This performs a plain INSERT with no existence check. Calling it twice for the same
@@ -327,10 +326,10 @@ namespace OPUS.DataAccess
         /// UpdatePatientFi calls InsertPatientFi, so InsertPatientFi must exist in the database
         /// before UpdatePatientFi runs. Otherwise the Exec fails at run time on the insert path.
         /// </summary>
-        [OpusDB("UpdatePatientFi", 489, OpusAppVer.Opus60, 1310, OPUS.Main.OpusBuild.SP, OpusAppVer.Opus71, 2683)]
+        [OpusDB("UpdatePatientFi", 489, OpusAppVer.Opus60, 1310, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2683)]
         public SP UpdatePatientFi2683()
         {
-            SP sp = new SP("UpdatePatientFi", OpusAppVer.Opus60, 1310, "", OPUS.Main.OpusBuild.old, OpusAppVer.Opus71, 2683);
+            SP sp = new SP("UpdatePatientFi", OpusAppVer.Opus60, 1310, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2683);
             _commandLine = "";
 
             _commandLine += "CREATE PROCEDURE dbo.UpdatePatientFi\n";

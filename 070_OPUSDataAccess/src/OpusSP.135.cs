@@ -3,7 +3,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Contains the Stored Procedures needed by Opus.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         #region PDM Planning Statistics
         /// <summary>
@@ -11,11 +11,11 @@ namespace OPUS.DataAccess
         /// recreates a per-year PediatricStatistics table, fills it with one row per child, and
         /// returns its contents.
         /// </summary>
-        [OpusDB("Createpedstatistics", 6000, OpusAppVer.Opus71, 1830, OPUS.Main.OpusBuild.atPatch, OpusAppVer.Opus71, 2516)]
+        [OpusDB("Createpedstatistics", 6000, OpusAppVer.Opus71, 1830, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2516)]
         public SP Createpedstatistics2516()
         {
             //Create SPclass
-            SP SPclass = new SP("Createpedstatistics", OpusAppVer.Opus71, 1830, "", OPUS.Main.OpusBuild.atPatch, OpusAppVer.Opus71, 2516);
+            SP SPclass = new SP("Createpedstatistics", OpusAppVer.Opus71, 1830, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2516);
             //Set CommandLine
             System.Text.StringBuilder sb = new System.Text.StringBuilder();
             // @Year may be any date. Only its year part is used, so 2015-06-10 and 2015-01-01 give

@@ -8,25 +8,24 @@ namespace OPUS.DataAccess
     /// Holds the builders for stored procedure scripts. Each method returns an SP whose CommandLine
     /// is the full CREATE PROCEDURE text, so the SQL inside the strings is what runs on the server.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// Shared buffer reused by the smaller builders. Each builder clears it before appending,
         /// so a script never carries text left over from the previous call.
         /// </summary>
-        private string _commandLine;
 
         #region DATABASE STORED PROCEDURES FIXED
         
         /// <summary>
         /// Create table with opus-reports recall-statistics, all info on pediatrics that is going to be recalled
         /// </summary>
-        [OpusDB("Createpedstatistics", 6000, OpusAppVer.Opus71, 2516, OpusBuild.Intern, OpusAppVer.Opus71, 2611)]
+        [OpusDB("Createpedstatistics", 6000, OpusAppVer.Opus71, 2516, OPUS.Main.OpusBuild.Internal, OpusAppVer.Opus71, 2611)]
         public SP Createpedstatistics2611()
         {
             // The SP arguments repeat the values in the OpusDB attribute above the method, so
             // change both together.
-            SP cls = new SP("Createpedstatistics", OpusAppVer.Opus71, 2516, "", OpusBuild.Intern, OpusAppVer.Opus71, 2611);
+            SP cls = new SP("Createpedstatistics", OpusAppVer.Opus71, 2516, "", OPUS.Main.OpusBuild.Internal, OpusAppVer.Opus71, 2611);
 
             StringBuilder strBuffer = new StringBuilder();
 
@@ -530,12 +529,12 @@ namespace OPUS.DataAccess
         /// I tillegg returneres alle poster fra HealthProp (med Priority fra HealthField) for gitt HealthID
         /// samt alle felter fra HealthField.
         /// </summary>
-        [OpusDB("SelectHealthFullByID", 550, OpusAppVer.Opus60, 0, OpusBuild.Ekstern, OpusAppVer.Opus71, 2533)]
+        [OpusDB("SelectHealthFullByID", 550, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2533)]
         public SP SelectHealthFullByID2533()
         {
             // The SP arguments repeat the values in the attribute above the method and must be
             // kept in step with it.
-            SP cls = new SP("SelectHealthFullByID", OpusAppVer.Opus60, 0, "", OpusBuild.Ekstern, OpusAppVer.Opus71, 2533);
+            SP cls = new SP("SelectHealthFullByID", OpusAppVer.Opus60, 0, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2533);
 
             // The shared buffer is reset first, so text from an earlier builder does not get
             // prepended to this script.
@@ -573,7 +572,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Returnerer siste periodontale undersøkelse og tilhørende journalposter for gitt pasient
         /// </summary>
-        [OpusDB("SelectPeriodontalDeepestPocketByPatientID", 2410, OpusAppVer.Opus60, 0, OpusBuild.Ekstern, OpusAppVer.Opus71, 2549)]
+        [OpusDB("SelectPeriodontalDeepestPocketByPatientID", 2410, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2549)]
         public SP SelectPeriodontalDeepestPocketByPatientID2549()
         {
             // Unlike the other builders, this call passes no OpusBuild value.
@@ -609,7 +608,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Legge til nytt etternavn i patientens regoversikt (PreLastName / DG 2569)
         /// </summary>
-        [OpusDB("InsertPreLastName", 488, OpusAppVer.Opus60, 0, OpusBuild.Ekstern, OpusAppVer.Opus71, 2569)]
+        [OpusDB("InsertPreLastName", 488, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2569)]
         public SP InsertPreLastName2569()
         {
             // No OpusBuild value is passed here, matching the builder above.

@@ -117,7 +117,7 @@ namespace OPUS.DataAccess
 
         #region "SelectComputerList"
 
-        [OpusDB("SelectComputerList", 310, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.UnSpecified, OpusAppVer.Opus71, 2793)]
+        [OpusDB("SelectComputerList", 310, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2793)]
         public SP SelectComputerList2793()
         {
             SP spSelectComputerList = new SP("SelectComputerList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2793);
@@ -142,7 +142,7 @@ namespace OPUS.DataAccess
 
         #region "SelectComputerByName"
 
-        [OpusDB("SelectComputerByName", 320, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.UnSpecified, OpusAppVer.Opus71, 2793)]
+        [OpusDB("SelectComputerByName", 320, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2793)]
         public SP SelectComputerByName2793()
         {
             SP spSelectComputerByName = new SP("SelectComputerByName", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2793);
@@ -168,7 +168,7 @@ namespace OPUS.DataAccess
 
         #region "UpdateComputer"
 
-        [OpusDB("UpdateComputer", 290, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.UnSpecified, OpusAppVer.Opus71, 2793)]
+        [OpusDB("UpdateComputer", 290, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2793)]
         public SP UpdateComputer2793()
         {
             SP spUpdateComputer = new SP("UpdateComputer", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2793);
@@ -202,7 +202,7 @@ namespace OPUS.DataAccess
 
         #region "InsertComputer"
 
-        [OpusDB("InsertComputer", 300, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.UnSpecified, OpusAppVer.Opus71, 2793)]
+        [OpusDB("InsertComputer", 300, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2793)]
         public SP InsertComputer2793()
         {
 
@@ -231,7 +231,7 @@ namespace OPUS.DataAccess
 
         #endregion
         #region SP DeleteRecordTextView
-        [OpusDB("DeleteRecordTextView", 2180, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.UnSpecified, OpusAppVer.Opus71, 2895)]
+        [OpusDB("DeleteRecordTextView", 2180, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2895)]
         public SP DeleteRecordTextView2895()
         {
             SP spDeleteRecordTextView = new SP("DeleteRecordTextView", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2895);

@@ -1,5 +1,4 @@
 using System;
-using OPUS.Data.Common;
 using OPUS.Main;
 
 namespace OPUS.DataAccess
@@ -12,7 +11,7 @@ namespace OPUS.DataAccess
     /// The numbers in this attribute are passed through unchanged to OpusDB.
     /// </summary>
     [OpusDB("SelectAppointmentEmptyBlockList",
-      2290, OpusAppVer.Opus60, 1122, OpusBuild.ALL_VALUES)]
+      2290, OpusAppVer.Opus60, 1122, OPUS.Main.OpusBuild.General)]
     public SP SelectAppointmentEmptyBlockList()
     {
       SP newSP = new SP("SelectAppointmentEmptyBlockList",

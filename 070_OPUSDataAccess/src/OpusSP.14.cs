@@ -14,7 +14,7 @@ namespace OPUS.DataAccess
 		/// The attribute and the SP constructor carry the same name and version bounds, and they
 		/// have to be kept equal when a new revision of this procedure is added.
 		/// </summary>
-		[OpusDB("SearchFreeWorkPeriodsBELSAVEL", (short)6501, OpusAppVer.Opus71, (short)2515, OpusBuild.All, 
+		[OpusDB("SearchFreeWorkPeriodsBELSAVEL", (short)6501, OpusAppVer.Opus71, (short)2515, OPUS.Main.OpusBuild.General, 
 			OpusAppVer.Opus71, (short)2566)]
 		public SP SearchFreeWorkPeriodsBELSAVEL2566()
 		{ 
@@ -371,7 +371,7 @@ AS
 		/// <summary>
 		/// This definition applies from 1125 up to 1150 of Opus60.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", (short)490, OpusAppVer.Opus60, (short)1125, OpusBuild.All, OpusAppVer.Opus60, (short)1150)]
+		[OpusDB("SelectEmployeeByID", (short)490, OpusAppVer.Opus60, (short)1125, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1150)]
 		public SP SelectEmployeeByID1150()
 		{ 
 
@@ -417,7 +417,7 @@ AS
 		/// The lower bound is 0, so this definition applies from the first build of Opus60 up to
 		/// 1077.
 		/// </summary>
-		[OpusDB("SelectEmployeeDynamic", (short)500, OpusAppVer.Opus60, (short)0, OpusBuild.All, OpusAppVer.Opus60, (short)1077)]
+		[OpusDB("SelectEmployeeDynamic", (short)500, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1077)]
 		public SP SelectEmployeeDynamic1077()
 		{ 
 
@@ -473,7 +473,7 @@ AS
 
 		#region SelectEmployeeDynamicByID
 
-		[OpusDB("SelectEmployeeDynamicByID", (short)510, OpusAppVer.Opus60, (short)0, OpusBuild.All, OpusAppVer.Opus60, (short)1077)]
+		[OpusDB("SelectEmployeeDynamicByID", (short)510, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1077)]
 		public SP SelectEmployeeDynamicByID1077()
 		{
 
@@ -534,7 +534,7 @@ AS
 		/// Versions 1112 to 1150 add AccountNumber and AccountType to the output.
 		/// SelectEmployeeByID returns these columns as well.
 		/// </summary>
-		[OpusDB("SelectEmployeeList", (short)520, OpusAppVer.Opus60, (short)1112, OpusBuild.All, OpusAppVer.Opus60, (short)1150)]
+		[OpusDB("SelectEmployeeList", (short)520, OpusAppVer.Opus60, (short)1112, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1150)]
 		public SP SelectEmployeeList1150()
 		{
 
@@ -569,7 +569,7 @@ AS
         /// This is the earlier definition of SelectEmployeeList, covering 0 to 1112. Its range ends
         /// where SelectEmployeeList1150 begins, so only one of the two applies to any given build.
         /// </summary>
-        [OpusDB("SelectEmployeeList", (short)520, OpusAppVer.Opus60, (short)0, OpusBuild.All, OpusAppVer.Opus60, (short)1112)]
+        [OpusDB("SelectEmployeeList", (short)520, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1112)]
         public SP SelectEmployeeList1112()
         {
 
@@ -602,7 +602,7 @@ AS
 		/// <summary>
 		/// Up to 1230 every health field is returned. The next definition takes over from 1230.
 		/// </summary>
-		[OpusDB("SelectHealthField", (short)555, OpusAppVer.Opus60, (short)0, OpusBuild.All, OpusAppVer.Opus60, (short)1230)]
+		[OpusDB("SelectHealthField", (short)555, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1230)]
 		public SP SelectHealthField1230()
 		{ 
 
@@ -634,7 +634,7 @@ AS
         /// <summary>
         /// The range spans application versions, from Opus60 1230 to Opus71 2783.
         /// </summary>
-        [OpusDB("SelectHealthField", (short)555, OpusAppVer.Opus60, (short)1230, OpusBuild.All, OpusAppVer.Opus71, (short)2783)]
+        [OpusDB("SelectHealthField", (short)555, OpusAppVer.Opus60, (short)1230, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2783)]
         public SP SelectHealthField2783()
         {
 

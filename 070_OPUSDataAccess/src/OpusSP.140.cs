@@ -2,15 +2,14 @@ using OPUS.Main;
 
 namespace OPUS.DataAccess
 {
-	internal class OpusSP
+	internal partial class OpusSP
 	{
-		private string _commandLine;
 
 		/// <summary>
 		/// Each method returns the CREATE PROCEDURE text inside an SP. _commandLine is shared field
 		/// state, so calls on the same instance must not overlap.
 		/// </summary>
-		[OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 1346, OpusBuild.BUILD_NOT_USED)]
+		[OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 1346, OPUS.Main.OpusBuild.General)]
 		public SP SelectNewCustomerNo()
 		{
 			SP sp = new SP("SelectNewCustomerNo", OpusAppVer.Opus60, 1346, "");
@@ -315,7 +314,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("SelectNewCustomerNoImport", 136, OpusAppVer.Opus62, 1720, OpusBuild.BUILD_NOT_USED)]
+		[OpusDB("SelectNewCustomerNoImport", 136, OpusAppVer.Opus62, 1720, OPUS.Main.OpusBuild.General)]
 		public SP SelectNewCustomerNoImport()
 		{
 			SP sp = new SP("SelectNewCustomerNoImport", OpusAppVer.Opus62, 1720, "");
@@ -354,7 +353,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("UpdateCustomerNoImport", 137, OpusAppVer.Opus62, 1741, OpusBuild.BUILD_NOT_USED)]
+		[OpusDB("UpdateCustomerNoImport", 137, OpusAppVer.Opus62, 1741, OPUS.Main.OpusBuild.General)]
 		public SP UpdateCustomerNoImport()
 		{
 			SP sp = new SP("UpdateCustomerNoImport", OpusAppVer.Opus62, 1741, "");
@@ -390,7 +389,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("InsertPatient", 485, OpusAppVer.Opus71, 2918, OpusBuild.BUILD_NOT_USED)]
+		[OpusDB("InsertPatient", 485, OpusAppVer.Opus71, 2918, OPUS.Main.OpusBuild.General)]
 		public SP InsertPatient()
 		{
 			SP sp = new SP("InsertPatient", OpusAppVer.Opus71, 2918, "");
@@ -521,7 +520,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("InsertPatientIs", 486, OpusAppVer.Opus60, 0, OpusBuild.BUILD_64)]
+		[OpusDB("InsertPatientIs", 486, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP InsertPatientIs()
 		{
 			SP sp = new SP("InsertPatientIs", OpusAppVer.Opus60, 0, "");

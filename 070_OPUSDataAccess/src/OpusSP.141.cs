@@ -90,7 +90,7 @@ UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNu
 		/// The RegionalSE target limits this definition to Swedish regional installations.
 		/// UpdatePatientSe calls it, so it must be installed alongside that procedure.
 		/// </summary>
-		[OpusDB("InsertPatientSe", (short)486, OpusAppVer.Opus71, 2240, OpusBuild.RegionalSE)]
+		[OpusDB("InsertPatientSe", (short)486, OpusAppVer.Opus71, 2240, OPUS.Main.OpusBuild.Sweden)]
 		public SP InsertPatientSe()
 		{
 			SP sp = new SP( "InsertPatientSe", OpusAppVer.Opus71, 2240, "");	
@@ -238,7 +238,7 @@ UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNu
 		/// <summary>
 		/// The RegionalFI target limits this definition to Finnish regional installations.
 		/// </summary>
-		[OpusDB("InsertPatientFi", (short)486, OpusAppVer.Opus71, 2683, OpusBuild.RegionalFI)]
+		[OpusDB("InsertPatientFi", (short)486, OpusAppVer.Opus71, 2683, OPUS.Main.OpusBuild.Finland)]
 		public SP InsertPatientFi()
 		{
 			SP sp = new SP( "InsertPatientFi", OpusAppVer.Opus71, 2683, "");	
@@ -268,7 +268,7 @@ UPDATE MainActor SET HasDNumber = @HasDNumber, HasHNumber = @HasHNumber, HasFHNu
 		/// OpusBuild.Both means this definition goes to every regional installation, not just one
 		/// country.
 		/// </summary>
-		[OpusDB("InsertPreLastName", (short)488, OpusAppVer.Opus71, 2569, OpusBuild.Both)]
+		[OpusDB("InsertPreLastName", (short)488, OpusAppVer.Opus71, 2569, OPUS.Main.OpusBuild.General)]
 		public SP InsertPreLastName()
 		{
 			SP sp = new SP( "InsertPreLastName", OpusAppVer.Opus71, 2569, "");	
@@ -440,7 +440,7 @@ CREATE PROCEDURE dbo.UpdatePatientNo(
 		/// This definition shares the number passed to its constructor with InsertPatientSe, and
 		/// both use the RegionalSE target.
 		/// </summary>
-		[OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, 2240, OpusBuild.RegionalSE)]
+		[OpusDB("UpdatePatientSe", (short)489, OpusAppVer.Opus71, 2240, OPUS.Main.OpusBuild.Sweden)]
 		public SP UpdatePatientSe()
 		{
 			SP sp = new SP( "UpdatePatientSe", OpusAppVer.Opus71, 2240, "");

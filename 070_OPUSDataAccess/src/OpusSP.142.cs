@@ -95,7 +95,7 @@ namespace OPUS.DataAccess
 			sp.CommandLine = _commandLine;
 			return sp;
 		}
-		[OpusDB("InsertDentalPatient", 150, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("InsertDentalPatient", 150, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP InsertDentalPatient()
 		{
 			SP sp = new SP ("InsertDentalPatient", OpusAppVer.Opus60, 0, "");
@@ -123,7 +123,7 @@ namespace OPUS.DataAccess
 		/// This inserts the Swedish insurance details for an existing patient id and then returns
 		/// the stored row through SelectDentalPatientSweByID.
 		/// </summary>
-		[OpusDB("InsertDentalPatientSwe", 160, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("InsertDentalPatientSwe", 160, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP InsertDentalPatientSwe()
 		{
 			SP sp = new SP ("InsertDentalPatientSwe", OpusAppVer.Opus60, 0, "");
@@ -147,7 +147,7 @@ namespace OPUS.DataAccess
 		/// EmployeeActor and Address rows. The whole sequence sits in one transaction, and the
 		/// procedure ends by returning the employee through SelectEmployeeByID.
 		/// </summary>
-		[OpusDB("InsertEmployee", 170, OpusAppVer.Opus71, 3087, OpusBuild.All)]
+		[OpusDB("InsertEmployee", 170, OpusAppVer.Opus71, 3087, OPUS.Main.OpusBuild.General)]
 		public SP InsertEmployee()
 		{
 			SP sp = new SP ("InsertEmployee", OpusAppVer.Opus71, 3087, "");
@@ -262,7 +262,7 @@ COMMIT TRAN
 		/// This adds one employee-to-business link row. The procedure itself does nothing to stop a
 		/// duplicate pair from being inserted.
 		/// </summary>
-		[OpusDB("InsertEmployeeBusiness", 180, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("InsertEmployeeBusiness", 180, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP InsertEmployeeBusiness()
 		{
 			SP sp = new SP ("InsertEmployeeBusiness", OpusAppVer.Opus60, 0, "");
@@ -280,7 +280,7 @@ COMMIT TRAN
 		/// <summary>
 		/// This adds one employee-to-team link row in lnkTeamEmployee.
 		/// </summary>
-		[OpusDB("InsertEmployeeTeam", 190, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("InsertEmployeeTeam", 190, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP InsertEmployeeTeam()
 		{
 			SP sp = new SP ("InsertEmployeeTeam", OpusAppVer.Opus60, 0, "");
@@ -295,7 +295,7 @@ COMMIT TRAN
 			sp.CommandLine = _commandLine;
 			return sp;
 		}
-		[OpusDB("InsertHealth", 200, OpusAppVer.Opus71, 2426, OpusBuild.All)]
+		[OpusDB("InsertHealth", 200, OpusAppVer.Opus71, 2426, OPUS.Main.OpusBuild.General)]
 		public SP InsertHealth()
 		{
 			SP sp = new SP ("InsertHealth", OpusAppVer.Opus71, 2426, "");
@@ -344,7 +344,7 @@ COMMIT TRAN
 			sp.CommandLine = _commandLine;
 			return sp;
 		}
-		[OpusDB("InsertHealthField", 210, OpusAppVer.Opus71, 2783, OpusBuild.All)]
+		[OpusDB("InsertHealthField", 210, OpusAppVer.Opus71, 2783, OPUS.Main.OpusBuild.General)]
 		public SP InsertHealthField()
 		{
 			SP sp = new SP ("InsertHealthField", OpusAppVer.Opus71, 2783, "");
@@ -392,7 +392,7 @@ COMMIT TRAN
 		/// This inserts one health property for an existing health record and then returns the
 		/// inserted row.
 		/// </summary>
-		[OpusDB("InsertHealthProp", 220, OpusAppVer.Opus71, 2664, OpusBuild.All)]
+		[OpusDB("InsertHealthProp", 220, OpusAppVer.Opus71, 2664, OPUS.Main.OpusBuild.General)]
 		public SP InsertHealthProp()
 		{
 			SP sp = new SP ("InsertHealthProp", OpusAppVer.Opus71, 2664, "");
@@ -422,7 +422,7 @@ COMMIT TRAN
 		/// changed the row since the caller read it, the timestamp differs, nothing is deleted, and
 		/// the affected-row count is 0. SET NOCOUNT OFF keeps that count visible to the caller.
 		/// </summary>
-		[OpusDB("DeleteHealthProp", 971, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("DeleteHealthProp", 971, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP DeleteHealthProp()
 		{
 			SP sp = new SP ("DeleteHealthProp", OpusAppVer.Opus60, 0, "");
@@ -444,7 +444,7 @@ COMMIT TRAN
 		/// <summary>
 		/// This adds a medication name with its active flag and returns the new row.
 		/// </summary>
-		[OpusDB("InsertMedicament", 223, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("InsertMedicament", 223, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP InsertMedicament()
 		{
 			SP sp = new SP ("InsertMedicament", OpusAppVer.Opus60, 0, "");
@@ -464,7 +464,7 @@ COMMIT TRAN
 			sp.CommandLine = _commandLine;
 			return sp;
 		}
-		[OpusDB("InsertUseOfMedicament", 224, OpusAppVer.Opus60, 1239, OpusBuild.All)]
+		[OpusDB("InsertUseOfMedicament", 224, OpusAppVer.Opus60, 1239, OPUS.Main.OpusBuild.General)]
 		public SP InsertUseOfMedicament()
 		{
 			SP sp = new SP ("InsertUseOfMedicament", OpusAppVer.Opus60, 1239, "");
@@ -492,7 +492,7 @@ COMMIT TRAN
 		/// Unlike most procedures here, this one carries a second version pair in both the
 		/// attribute and the SP constructor. The two pairs are kept identical.
 		/// </summary>
-		[OpusDB("InsertPhone", 230, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1500)]
+		[OpusDB("InsertPhone", 230, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
 		public SP InsertPhone()
 		{
 			SP sp = new SP ("InsertPhone", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1500);

@@ -6,20 +6,19 @@ namespace OPUS.DataAccess {
     /// <summary>
     /// This class contains the definitions of the stored procedures of the database.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
 
         /// <summary>
         /// Each method resets this field before building its script, so it holds only the last
         /// script built.
         /// </summary>
-        string _commandLine;
 
         /// <summary>
         /// The version and build passed to SP in each method match the ones in its OpusDB
         /// attribute. Keep both in step when changing either.
         /// </summary>
-        [OpusDB("SelectComputerByName", 320, OpusAppVer.Opus71, 2793, OpusBuild.Current)]
+        [OpusDB("SelectComputerByName", 320, OpusAppVer.Opus71, 2793, OPUS.Main.OpusBuild.General)]
         public SP SelectComputerByName() 
         {
             SP opusSP = new SP("SelectComputerByName", OpusAppVer.Opus71, 2793, "");
@@ -44,7 +43,7 @@ namespace OPUS.DataAccess {
         }
 
 
-        [OpusDB("SelectComputerByID", 330, OpusAppVer.Opus60, 0, OpusBuild.Current)]
+        [OpusDB("SelectComputerByID", 330, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectComputerByID() {
             SP opusSP = new SP("SelectComputerByID", OpusAppVer.Opus60, 0, "");
             _commandLine = "";
@@ -68,7 +67,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectPatientByID", 340, OpusAppVer.Opus60, 0, OpusBuild.Current)]
+        [OpusDB("SelectPatientByID", 340, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPatientByID() {
             SP opusSP = new SP("SelectPatientByID", OpusAppVer.Opus60, 0, "");
             _commandLine = "";
@@ -96,7 +95,7 @@ namespace OPUS.DataAccess {
         /// <summary>
         /// Returns a SP object with required data to execute SelectPatientDynamic stored procedure.
         /// </summary>
-        [OpusDB("SelectPatientDynamic", 350, OpusAppVer.Opus62, 1500, OpusBuild.Current)]
+        [OpusDB("SelectPatientDynamic", 350, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General)]
         public SP SelectPatientDynamic() {
             SP opusSP = new SP("SelectPatientDynamic", OpusAppVer.Opus62, 1500, "");
             _commandLine = "";
@@ -133,7 +132,7 @@ namespace OPUS.DataAccess {
         /// <summary>
         /// Returns a SP object with required data to execute SelectPatientDynamicByID stored procedure.
         /// </summary>
-        [OpusDB("SelectPatientDynamicByID", 390, OpusAppVer.Opus62, 1500, OpusBuild.Current)]
+        [OpusDB("SelectPatientDynamicByID", 390, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General)]
         public SP SelectPatientDynamicByID() {
             SP opusSP = new SP("SelectPatientDynamicByID", OpusAppVer.Opus62, 1500, "");
             _commandLine = "";
@@ -184,7 +183,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectPatientList", 420, OpusAppVer.Opus60, 0, OpusBuild.Current)]
+        [OpusDB("SelectPatientList", 420, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPatientList() {
             SP opusSP = new SP("SelectPatientList", OpusAppVer.Opus60, 0, "");
             _commandLine = "";
@@ -203,7 +202,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectPatientRevisionsByPatientID", 5715, OpusAppVer.Opus60, 0, OpusBuild.Current)]
+        [OpusDB("SelectPatientRevisionsByPatientID", 5715, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPatientRevisionsByPatientID() {
             SP opusSP = new SP("SelectPatientRevisionsByPatientID", OpusAppVer.Opus60, 0, "Retrieves all the patientrevisions for the specified patient");
             _commandLine = "";
@@ -231,7 +230,7 @@ namespace OPUS.DataAccess {
         /// The C# method name differs from the procedure name. Installation uses the string names,
         /// not the method name.
         /// </summary>
-        [OpusDB("SelectPatientByIDIs", 5716, OpusAppVer.Opus60, 0, OpusBuild.Connectives)]
+        [OpusDB("SelectPatientByIDIs", 5716, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPatientDynamicByIDIs() {
             SP opusSP = new SP("SelectPatientByIDIs", OpusAppVer.Opus60, 0, "");
             _commandLine = "";
@@ -251,7 +250,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 3085, OpusBuild.Current)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 3085, OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeByID()
         {
             SP opusSP = new SP("SelectEmployeeByID", OpusAppVer.Opus71, 3085, "");
@@ -285,7 +284,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectEmployeeDynamic", 500, OpusAppVer.Opus62, 1500, OpusBuild.Current)]
+        [OpusDB("SelectEmployeeDynamic", 500, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeDynamic() {
             SP opusSP = new SP("SelectEmployeeDynamic", OpusAppVer.Opus62, 1500, "");
             _commandLine = "";
@@ -328,7 +327,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectEmployeeDynamicByID", 510, OpusAppVer.Opus62, 1500 , OpusBuild.Current)]
+        [OpusDB("SelectEmployeeDynamicByID", 510, OpusAppVer.Opus62, 1500 , OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeDynamicByID() {
             SP opusSP = new SP("SelectEmployeeDynamicByID", OpusAppVer.Opus62, 1500, "");
             _commandLine = "";
@@ -378,7 +377,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 3085, OpusBuild.Current)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 3085, OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeList()
         {
             SP opusSP = new SP("SelectEmployeeList", OpusAppVer.Opus71, 3085, "");
@@ -407,7 +406,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectEmployeeToActivate", 530, OpusAppVer.Opus71, 2400, OpusBuild.Current)]
+        [OpusDB("SelectEmployeeToActivate", 530, OpusAppVer.Opus71, 2400, OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeToActivate()
         {
             SP opusSP = new SP("SelectEmployeeToActivate", OpusAppVer.Opus71, 2400, "");
@@ -463,7 +462,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectHealthFullByPatientID", 540, OpusAppVer.Opus60, 1239, OpusBuild.Current)]
+        [OpusDB("SelectHealthFullByPatientID", 540, OpusAppVer.Opus60, 1239, OPUS.Main.OpusBuild.General)]
         public SP SelectHealthFullByPatientID() {
             SP opusSP = new SP("SelectHealthFullByPatientID", OpusAppVer.Opus60, 1239, "");
 
@@ -536,7 +535,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("SelectHealthFullByID", 550, OpusAppVer.Opus71, 2533, OpusBuild.Current)]
+        [OpusDB("SelectHealthFullByID", 550, OpusAppVer.Opus71, 2533, OPUS.Main.OpusBuild.General)]
         public SP SelectHealthFullByID() {
             SP opusSP = new SP("SelectHealthFullByID", OpusAppVer.Opus71, 2533, "");
 
@@ -570,7 +569,7 @@ namespace OPUS.DataAccess {
             return opusSP;
         }
 
-        [OpusDB("UpdateHealthFieldGenCave", 541, OpusAppVer.Opus60, 0, OpusBuild.Current)]
+        [OpusDB("UpdateHealthFieldGenCave", 541, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdateHealthFieldGenCave() {
             SP opusSP = new SP("UpdateHealthFieldGenCave", OpusAppVer.Opus60, 0, "");
             _commandLine = "";

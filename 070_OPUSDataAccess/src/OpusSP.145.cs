@@ -8,13 +8,12 @@ namespace OPUS.DataAccess
 	/// from the same procedure name and version numbers that its OpusDB attribute carries, so a
 	/// name or version changed in one place has to be changed in the other as well.
 	/// </summary>
-	internal class OpusSP
+	internal partial class OpusSP
 	{
 		/// <summary>
 		/// This is shared scratch text. Every method empties it before appending its own lines, so
 		/// two calls must not run at the same time on one instance.
 		/// </summary>
-		private string _commandLine;
 		[OpusDB("SelectMainDataControlFiller", 560, OpusAppVer.Opus71, 2400)]
 		public SP SelectMainDataControlFiller()
 		{
@@ -217,7 +216,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("SelectPhoneByID", 590, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus62, 1500)]
+		[OpusDB("SelectPhoneByID", 590, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
 		public SP SelectPhoneByID()
 		{
 			// The first version pair gives the point from which this procedure applies. The second
@@ -245,7 +244,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("SelectPhoneByType", 600, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus62, 1500)]
+		[OpusDB("SelectPhoneByType", 600, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
 		public SP SelectPhoneByType()
 		{
 			SP sp = new SP("SelectPhoneByType", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1500);

@@ -1,8 +1,6 @@
 using System;
 using OPUS.BusinessLogic;
 using OPUS.Main;
-using OPUS.SystemManager;
-using OPUS.StartupManager;
 using System.Data.SqlClient;
 
 namespace OPUS.DataAccess
@@ -18,7 +16,7 @@ namespace OPUS.DataAccess
         /// version and build it belongs to; the SP object is built with the same name, version and
         /// build number, so the two must be changed together.
         /// </summary>
-        [OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus71, 3059, OpusBuild.All)]
+        [OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus71, 3059, OPUS.Main.OpusBuild.General)]
         public SP UpdateEnterprise()
         {
             SP spMainActor = new SP("UpdateEnterprise", OpusAppVer.Opus71, 3059);
@@ -131,7 +129,7 @@ exec SelectEnterpriseByID @EnterpriseID";
         /// Registered with order number 1570, after UpdateEnterprise, and with the same version and
         /// build number 3059, which the SP constructor repeats.
         /// </summary>
-        [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus71, 3059, OpusBuild.All)]
+        [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus71, 3059, OPUS.Main.OpusBuild.General)]
         public SP InsertEnterprise()
         {
             SP spMainActor = new SP("InsertEnterprise", OpusAppVer.Opus71, 3059);
@@ -294,7 +292,7 @@ Exec SelectEnterpriseByID @ActorID";
         /// Registered with order number 800 and build number 3084; the SP constructor below must
         /// repeat the same version and build.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 3084, OpusBuild.All)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 3084, OPUS.Main.OpusBuild.General)]
         public SP InsertBusiness()
         {
             SP spBusiness = new SP("InsertBusiness", OpusAppVer.Opus71, 3084);

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This applies from build 3084 of this application version up to the maximum build.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 3084, OpusBuild.MaxBuild)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 3084, OPUS.Main.OpusBuild.General)]
         public SP UpdateBusiness()
         {
             // The procedure is registered with the same name, application version and build as in
@@ -441,12 +441,12 @@ ELSE
             return sp;
         }
 
-        [OpusDB("SelectResourceList", 950, OpusAppVer.Opus60, 0, OpusBuild.MaxBuild, OpusAppVer.Opus70, 1855)]
+        [OpusDB("SelectResourceList", 950, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1855)]
         public SP SelectResourceList()
         {
             // The constructor arguments mirror the attribute, including the trailing version and
             // build pair. Change them together.
-            SP sp = new SP("SelectResourceList", OpusAppVer.Opus60, 0, "", OpusBuild.MaxBuild, OpusAppVer.Opus70, 1855);
+            SP sp = new SP("SelectResourceList", OpusAppVer.Opus60, 0, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1855);
             _commandLine = "";
             _commandLine += "\n";
             _commandLine += "create procedure dbo.[SelectResourceList] \n";

@@ -110,7 +110,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// Inserts a new external user and records its password in the password history.
 		/// </summary>
-		[OpusDB("InsertExternalUser", 1080, OpusAppVer.Opus71, 2949, OpusBuild.Current)]
+		[OpusDB("InsertExternalUser", 1080, OpusAppVer.Opus71, 2949, OPUS.Main.OpusBuild.General)]
 		public SP InsertExternalUser()
 		{
             // This procedure was introduced in 7.1 build 2949, so the SP tag carries the build as

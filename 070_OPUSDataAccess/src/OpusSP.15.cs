@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
 		/// 1105. The version numbers here must match the ones passed to the SP constructor below,
 		/// and the next version's range must begin where this one ends.
 		/// </summary>
-		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 1090, OpusBuild.Latest, OpusAppVer.Opus60, 1105)]
+		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 1090, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1105)]
 		public SP UpdatePatient1105()
 		{
 			// The version arguments repeat the attribute's range. The empty string is passed
@@ -180,7 +180,7 @@ namespace OPUS.DataAccess
 		/// This version follows UpdatePatient1105 and starts at the build where that one ends
 		/// (1105). It applies up to 1257.
 		/// </summary>
-		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 1105, OpusBuild.Latest, OpusAppVer.Opus60, 1257)]
+		[OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 1105, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1257)]
 		public SP UpdatePatient1257()
 		{
 			// The version arguments must stay the same as the attribute range above.

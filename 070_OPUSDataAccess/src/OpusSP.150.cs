@@ -7,13 +7,13 @@ namespace OPUS.DataAccess
         /// Stored Procedure SelectArchiveList
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB ("SelectArchiveList",1450,Main.OpusAppVer.Opus60, 0, Main.OpusBuild.AllBuilds)]
+        [OpusDB ("SelectArchiveList",1450,OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectArchiveList()
         {
             // The SP object only carries the generated CREATE text and its metadata. The shared
             // _commandLine field is reset on the next line, so text left over from a previously
             // generated procedure is not carried into this one.
-            SP op=new SP("SelectArchiveList", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("SelectArchiveList", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+="CREATE PROCEDURE dbo.SelectArchiveList\n";
             _commandLine+="/* Show what */\n";
@@ -255,10 +255,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure SaveApplication
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("SaveApplication", 1470, Main.OpusAppVer.Opus70, 1934, Main.OpusBuild.AllBuilds)]
+        [OpusDB("SaveApplication", 1470, OpusAppVer.Opus70, 1934, OPUS.Main.OpusBuild.General)]
         public SP SaveApplication()
         {
-            SP op = new SP("SaveApplication", Main.OpusAppVer.Opus70, 1934, "");
+            SP op = new SP("SaveApplication", OpusAppVer.Opus70, 1934, "");
             System.Text.StringBuilder strSQL = new System.Text.StringBuilder();
 
             // This is an upsert that keeps Application as a single row with ApplicationID 1.
@@ -336,12 +336,12 @@ namespace OPUS.DataAccess
         /// Stored Procedure SelectApplication
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("SelectApplication", 1490, Main.OpusAppVer.Opus62, 2173, Main.OpusBuild.AllBuilds)]
+        [OpusDB("SelectApplication", 1490, OpusAppVer.Opus62, 2173, OPUS.Main.OpusBuild.General)]
         public SP SelectApplication()
         {
             // Besides the columns SaveApplication writes, this procedure also returns TestSystem,
             // which SaveApplication never sets.
-            SP op=new SP("SelectApplication", Main.OpusAppVer.Opus62, 2173,"");
+            SP op=new SP("SelectApplication", OpusAppVer.Opus62, 2173,"");
             op.CommandLine="CREATE PROCEDURE dbo.[SelectApplication] \n"  
             +"AS\n"
             +"\n"
@@ -368,10 +368,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure SelectCountryList
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("SelectCountryList", 1500, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.AllBuilds)]
+        [OpusDB("SelectCountryList", 1500, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectCountryList()
         {
-            SP op=new SP("SelectCountryList", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("SelectCountryList", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+="CREATE PROCEDURE dbo.[SelectCountryList] \n";
             _commandLine+="AS\n";
@@ -393,10 +393,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure SelectCountryByID
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("SelectCountryByID", 1510, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.AllBuilds)]
+        [OpusDB("SelectCountryByID", 1510, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectCountryByID()
         {
-            SP op=new SP("SelectCountryByID", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("SelectCountryByID", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+="CREATE PROCEDURE dbo.[SelectCountryByID] \n";
             _commandLine+="(\n";
@@ -423,10 +423,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure DeleteBusinessInt
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("DeleteBusinessInt", 5010, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.OpusWebIntegration)]
+        [OpusDB("DeleteBusinessInt", 5010, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteBusinessInt()
         {
-            SP op=new SP("DeleteBusinessInt", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("DeleteBusinessInt", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+="CREATE PROCEDURE dbo.[DeleteBusinessInt] \n";
             _commandLine+="(\n";
@@ -453,12 +453,12 @@ namespace OPUS.DataAccess
         /// Stored Procedure InsertBusinessInt
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("InsertBusinessInt", 5020, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.OpusWebIntegration)]
+        [OpusDB("InsertBusinessInt", 5020, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertBusinessInt()
         {
             // Any change to this parameter order also affects UpdateBusinessInt, which calls this
             // procedure with positional arguments.
-            SP op=new SP("InsertBusinessInt", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("InsertBusinessInt", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+="CREATE PROCEDURE dbo.[InsertBusinessInt]\n";
             _commandLine+="(\n";
@@ -494,10 +494,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure SelectBusinessIntByID
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("SelectBusinessIntByID", 5030, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.OpusWebIntegration)]
+        [OpusDB("SelectBusinessIntByID", 5030, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectBusinessIntByID()
         {
-            SP op=new SP("SelectBusinessIntByID", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("SelectBusinessIntByID", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+="CREATE PROCEDURE dbo.[SelectBusinessIntByID] \n";
             _commandLine+="(\n";
@@ -527,10 +527,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure SelectBusinessIntByLicenseProfile
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("SelectBusinessIntByLicenseProfile", 5040, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.OpusWebIntegration)]
+        [OpusDB("SelectBusinessIntByLicenseProfile", 5040, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectBusinessIntByLicenseProfile()
         {
-            SP op=new SP("SelectBusinessIntByLicenseProfile", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("SelectBusinessIntByLicenseProfile", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+="CREATE PROCEDURE dbo.[SelectBusinessIntByLicenseProfile] \n";
             _commandLine+="(\n";
@@ -557,10 +557,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure SelectBusinessIntList
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("SelectBusinessIntList", 5050, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.OpusWebIntegration)]
+        [OpusDB("SelectBusinessIntList", 5050, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectBusinessIntList()
         {
-            SP op=new SP("SelectBusinessIntList", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("SelectBusinessIntList", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+="CREATE PROCEDURE dbo.[SelectBusinessIntList] \n";
             _commandLine+="AS\n";
@@ -582,10 +582,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure UpdateBusinessInt
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("UpdateBusinessInt", 5060, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.OpusWebIntegration)]
+        [OpusDB("UpdateBusinessInt", 5060, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdateBusinessInt()
         {
-            SP op=new SP("UpdateBusinessInt", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("UpdateBusinessInt", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             // Leading whitespace before CREATE PROCEDURE is allowed by SQL Server and does not
             // change the procedure that is created.
@@ -626,10 +626,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure DeleteEmployeeInt
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("DeleteEmployeeInt", 5070, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.OpusWebIntegration)]
+        [OpusDB("DeleteEmployeeInt", 5070, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteEmployeeInt()
         {
-            SP op=new SP("DeleteEmployeeInt", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("DeleteEmployeeInt", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+=" CREATE PROCEDURE dbo.[DeleteEmployeeInt] \n";
             _commandLine+="(\n";
@@ -657,10 +657,10 @@ namespace OPUS.DataAccess
         /// Stored Procedure InsertEmployeeInt
         /// </summary>
         //This part is needed to be able to code create on this storedprocedure
-        [Main.OpusDB("InsertEmployeeInt", 5080, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.OpusWebIntegration)]
+        [OpusDB("InsertEmployeeInt", 5080, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertEmployeeInt()
         {
-            SP op=new SP("InsertEmployeeInt", Main.OpusAppVer.Opus60, 0,"");
+            SP op=new SP("InsertEmployeeInt", OpusAppVer.Opus60, 0,"");
             _commandLine="";
             _commandLine+="CREATE PROCEDURE dbo.InsertEmployeeInt\n";
             _commandLine+="(\n";

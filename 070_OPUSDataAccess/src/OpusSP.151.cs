@@ -1,6 +1,5 @@
 using System;
 using OPUS.Main;
-using OPUS.DataAccess.OpusDataSetTableAdapters;
 
 
 namespace OPUS.DataAccess
@@ -11,7 +10,7 @@ namespace OPUS.DataAccess
         /// Every method in this class fills the shared _commandLine field and then copies it into
         /// the returned SP, so two of these methods must not run at the same time on one instance.
         /// </summary>
-        [OpusDB("SelectEmployeeIntByID", 5090, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("SelectEmployeeIntByID", 5090, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeIntByID()
         {
             // The name, app version and build given here repeat the attribute above; change them
@@ -53,7 +52,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectEmployeeIntByLicenseProfileID", 5100, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("SelectEmployeeIntByLicenseProfileID", 5100, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeIntByLicenseProfileID()
         {
             SP newProc = new SP("SelectEmployeeIntByLicenseProfileID", OpusAppVer.Opus60, 0, "");
@@ -90,7 +89,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectEmployeeIntList", 5110, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("SelectEmployeeIntList", 5110, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeIntList()
         {
             SP newProc = new SP("SelectEmployeeIntList", OpusAppVer.Opus60, 0, "");
@@ -119,7 +118,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("UpdateEmployeeInt", 5120, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("UpdateEmployeeInt", 5120, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdateEmployeeInt()
         {
             SP newProc = new SP("UpdateEmployeeInt", OpusAppVer.Opus60, 0, "");
@@ -162,7 +161,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("DeleteLicenseProfileInt", 5130, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("DeleteLicenseProfileInt", 5130, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteLicenseProfileInt()
         {
             SP newProc = new SP("DeleteLicenseProfileInt", OpusAppVer.Opus60, 0, "");
@@ -185,7 +184,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("DeleteLnkActorGroup", 5135, OpusAppVer.Opus60, 0, OpusBuild.AllOpus)]
+        [OpusDB("DeleteLnkActorGroup", 5135, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteLnkActorGroup()
         {
             SP newProc = new SP("DeleteLnkActorGroup", OpusAppVer.Opus60, 0, "");
@@ -213,7 +212,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("InsertLicenseProfileInt", 5140, OpusAppVer.Opus60, 1231, OpusBuild.Accounting)]
+        [OpusDB("InsertLicenseProfileInt", 5140, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General)]
         public SP InsertLicenseProfileInt()
         {
             // The value 1231 here and in the attribute must match.
@@ -259,7 +258,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectLicenseProfileIntByPatientID", 5150, OpusAppVer.Opus60, 1231, OpusBuild.Accounting)]
+        [OpusDB("SelectLicenseProfileIntByPatientID", 5150, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General)]
         public SP SelectLicenseProfileIntByPatientID()
         {
             SP newProc = new SP("SelectLicenseProfileIntByPatientID", OpusAppVer.Opus60, 1231, "");
@@ -287,7 +286,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectLicenseProfileIntByID", 5160, OpusAppVer.Opus60, 1231, OpusBuild.Accounting)]
+        [OpusDB("SelectLicenseProfileIntByID", 5160, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General)]
         public SP SelectLicenseProfileIntByID()
         {
             SP newProc = new SP("SelectLicenseProfileIntByID", OpusAppVer.Opus60, 1231, "");
@@ -314,7 +313,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectLicenseProfileIntList", 5170, OpusAppVer.Opus60, 1231, OpusBuild.Accounting)]
+        [OpusDB("SelectLicenseProfileIntList", 5170, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General)]
         public SP SelectLicenseProfileIntList()
         {
             SP newProc = new SP("SelectLicenseProfileIntList", OpusAppVer.Opus60, 1231, "");
@@ -336,7 +335,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("UpdateLicenseProfileInt", 5180, OpusAppVer.Opus60, 1231, OpusBuild.Accounting)]
+        [OpusDB("UpdateLicenseProfileInt", 5180, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General)]
         public SP UpdateLicenseProfileInt()
         {
             SP newProc = new SP("UpdateLicenseProfileInt", OpusAppVer.Opus60, 1231, "");
@@ -379,7 +378,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("DeleteLicenseProfileXmlInt", 5190, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("DeleteLicenseProfileXmlInt", 5190, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteLicenseProfileXmlInt()
         {
             SP newProc = new SP("DeleteLicenseProfileXmlInt", OpusAppVer.Opus60, 0, "");
@@ -401,7 +400,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("InsertLicenseProfileXmlInt", 5200, OpusAppVer.Opus60, 1231, OpusBuild.Accounting)]
+        [OpusDB("InsertLicenseProfileXmlInt", 5200, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General)]
         public SP InsertLicenseProfileXmlInt()
         {
             SP newProc = new SP("InsertLicenseProfileXmlInt", OpusAppVer.Opus60, 1231, "");
@@ -443,7 +442,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectLicenseProfileXmlIntByID", 5210, OpusAppVer.Opus60, 1231, OpusBuild.Accounting)]
+        [OpusDB("SelectLicenseProfileXmlIntByID", 5210, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General)]
         public SP SelectLicenseProfileXmlIntByID()
         {
             SP newProc = new SP("SelectLicenseProfileXmlIntByID", OpusAppVer.Opus60, 1231, "");
@@ -475,7 +474,7 @@ namespace OPUS.DataAccess
         /// This one has a later app version and build than its neighbours (Opus71, 2626), so
         /// installations upgrade it at that version.
         /// </summary>
-        [OpusDB("SelectLicenseProfileXmlIntByLicenseProfileID", 5220, OpusAppVer.Opus71, 2626, OpusBuild.Accounting)]
+        [OpusDB("SelectLicenseProfileXmlIntByLicenseProfileID", 5220, OpusAppVer.Opus71, 2626, OPUS.Main.OpusBuild.General)]
         public SP SelectLicenseProfileXmlIntByLicenseProfileID()
         {
             SP newProc = new SP("SelectLicenseProfileXmlIntByLicenseProfileID", OpusAppVer.Opus71, 2626, "");
@@ -509,7 +508,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectLicenseProfileXmlIntList", 5230, OpusAppVer.Opus60, 1231, OpusBuild.Accounting)]
+        [OpusDB("SelectLicenseProfileXmlIntList", 5230, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General)]
         public SP SelectLicenseProfileXmlIntList()
         {
             SP newProc = new SP("SelectLicenseProfileXmlIntList", OpusAppVer.Opus60, 1231, "");
@@ -533,7 +532,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("UpdateLicenseProfileXmlInt", 5240, OpusAppVer.Opus60, 1231, OpusBuild.Accounting)]
+        [OpusDB("UpdateLicenseProfileXmlInt", 5240, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General)]
         public SP UpdateLicenseProfileXmlInt()
         {
             SP newProc = new SP("UpdateLicenseProfileXmlInt", OpusAppVer.Opus60, 1231, "");
@@ -571,7 +570,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("DeletePermissionInt", 5250, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("DeletePermissionInt", 5250, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeletePermissionInt()
         {
             SP newProc = new SP("DeletePermissionInt", OpusAppVer.Opus60, 0, "");
@@ -594,7 +593,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB("InsertPermissionInt", 5260, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("InsertPermissionInt", 5260, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertPermissionInt()
         {
             SP newProc = new SP("InsertPermissionInt", OpusAppVer.Opus60, 0, "");
@@ -634,7 +633,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectPermissionIntByID", 5270, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("SelectPermissionIntByID", 5270, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPermissionIntByID()
         {
             SP newProc = new SP("SelectPermissionIntByID", OpusAppVer.Opus60, 0, "");
@@ -663,7 +662,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectPermissionIntByLicenseProfileID", 5280, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("SelectPermissionIntByLicenseProfileID", 5280, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPermissionIntByLicenseProfileID()
         {
             SP newProc = new SP("SelectPermissionIntByLicenseProfileID", OpusAppVer.Opus60, 0, "");
@@ -702,7 +701,7 @@ namespace OPUS.DataAccess
 			return newProc;
         }
 
-        [OpusDB("SelectPermissionIntList", 5290, OpusAppVer.Opus60, 0, OpusBuild.Accounting)]
+        [OpusDB("SelectPermissionIntList", 5290, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectPermissionIntList()
         {
             SP newProc = new SP("SelectPermissionIntList", OpusAppVer.Opus60, 0, "");

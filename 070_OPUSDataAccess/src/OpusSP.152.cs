@@ -1,7 +1,6 @@
 using System;
 using System.Windows.Forms;
 
-using OPUS.Core;
 using OPUS.Main;
 
 namespace OPUS.DataAccess
@@ -11,7 +10,7 @@ namespace OPUS.DataAccess
         #region SP_UpdatePermissionInt_5300
 
         
-        [OpusDB("UpdatePermissionInt", 5300, OpusAppVer.Opus60, 0, OpusBuild.DevelopmentPrototype)]
+        [OpusDB("UpdatePermissionInt", 5300, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdatePermissionInt()
         {
             // SP is tagged with the same name, version and build as the OpusDB attribute above it,
@@ -115,7 +114,7 @@ namespace OPUS.DataAccess
         #region SP_DeleteRegSettingInt_5310
 
         
-        [OpusDB("DeleteRegSettingInt", 5310, OpusAppVer.Opus60, 0, OpusBuild.DevelopmentPrototype)]
+        [OpusDB("DeleteRegSettingInt", 5310, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteRegSettingInt()
         {
             SP sp = new SP("DeleteRegSettingInt", OpusAppVer.Opus60, 0);
@@ -139,7 +138,7 @@ namespace OPUS.DataAccess
         #region SP_InsertRegSettingInt_5320
 
         
-        [OpusDB("InsertRegSettingInt", 5320, OpusAppVer.Opus60, 0, OpusBuild.DevelopmentPrototype)]
+        [OpusDB("InsertRegSettingInt", 5320, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertRegSettingInt()
         {
             SP sp = new SP("InsertRegSettingInt", OpusAppVer.Opus60, 0);
@@ -180,7 +179,7 @@ namespace OPUS.DataAccess
         #region SP_SelectRegSettingIntByID_5330
 
         
-        [OpusDB("SelectRegSettingIntByID", 5330, OpusAppVer.Opus60, 0, OpusBuild.DevelopmentPrototype)]
+        [OpusDB("SelectRegSettingIntByID", 5330, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectRegSettingIntByID()
         {
             SP sp = new SP("SelectRegSettingIntByID", OpusAppVer.Opus60, 0);
@@ -209,7 +208,7 @@ namespace OPUS.DataAccess
         #region SP_SelectRegSettingIntByLicenseProfileID_5340
 
         
-        [OpusDB("SelectRegSettingIntByLicenseProfileID", 5340, OpusAppVer.Opus60, 0, OpusBuild.DevelopmentPrototype)]
+        [OpusDB("SelectRegSettingIntByLicenseProfileID", 5340, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectRegSettingIntByLicenseProfileID()
         {
             SP sp = new SP("SelectRegSettingIntByLicenseProfileID", OpusAppVer.Opus60, 0);
@@ -240,7 +239,7 @@ namespace OPUS.DataAccess
         #region SP_SelectRegSettingIntByList_5350
 
         
-        [OpusDB("SelectRegSettingIntByList", 5350, OpusAppVer.Opus60, 0, OpusBuild.DevelopmentPrototype)]
+        [OpusDB("SelectRegSettingIntByList", 5350, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectRegSettingIntByList()
         {
             SP sp = new SP("SelectRegSettingIntByList", OpusAppVer.Opus60, 0);
@@ -267,7 +266,7 @@ namespace OPUS.DataAccess
         #region SP_UpdateRegSettingInt_5360
 
         
-        [OpusDB("UpdateRegSettingInt", 5360, OpusAppVer.Opus60, 0, OpusBuild.DevelopmentPrototype)]
+        [OpusDB("UpdateRegSettingInt", 5360, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdateRegSettingInt()
         {
             SP sp = new SP("UpdateRegSettingInt", OpusAppVer.Opus60, 0);

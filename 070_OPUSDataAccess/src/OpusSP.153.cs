@@ -3,7 +3,6 @@
 using System;
 using System.Windows.Forms;
 using OPUS.Main;
-using OPUS.Data.MSAppInterface;
 
 #endregion Imports
 

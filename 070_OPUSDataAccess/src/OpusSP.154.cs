@@ -8,9 +8,8 @@ namespace OPUS.DataAccess
 	/// inside an SP object. The field is cleared at the start of every method, so no method relies
 	/// on text left over from another.
 	/// </summary>
-	internal class OpusSP
+	internal partial class OpusSP
 	{
-		private string _commandLine;
 
 		/// <summary>
 		/// The name in the attribute, the SP constructor and the CREATE PROCEDURE line should all

@@ -14,7 +14,7 @@ namespace OPUS.DataAccess
         /// pair. Keep the attribute and the constructor arguments in step when either changes.
         /// </summary>
         [OpusDB("SelectPlannerNoteDynamic", 2050,
-        OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus70, 1855)]
+        OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1855)]
         public SP SelectPlannerNoteDynamic()
         {
             // The same range as in the attribute above, including the extra version and build
@@ -95,7 +95,7 @@ namespace OPUS.DataAccess
         /// Insert a new PlannerNote
         /// </summary>
         [OpusDB("InsertPlannerNote", 2060,
-        OpusAppVer.Opus60, 0, OpusBuild.Max)]
+        OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertPlannerNote()
         {
             // This procedure has no upper version bound in the constructor, unlike
@@ -137,7 +137,7 @@ namespace OPUS.DataAccess
         /// <param name="TS_PlannerNote">Time stamp (last-saved)</param>
         /// <param name="Note">Updated note</param>
         [OpusDB("UpdatePlannerNote", 2070,
-        OpusAppVer.Opus60, 0, OpusBuild.Max)]
+        OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdatePlannerNote()
         {
             SP sp = new SP("UpdatePlannerNote", OpusAppVer.Opus60, 0, "");
@@ -174,7 +174,7 @@ namespace OPUS.DataAccess
         /// </summary>
         /// <returns>void</returns>
         [OpusDB("DeletePlannerNote", 2080,
-        OpusAppVer.Opus60, 0, OpusBuild.Max)]
+        OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeletePlannerNote()
         {
             SP sp = new SP("DeletePlannerNote", OpusAppVer.Opus60, 0, "");
@@ -202,7 +202,7 @@ namespace OPUS.DataAccess
         /// Select employee resource for a specific employee
         /// </summary>
         [OpusDB("SelectEmployeeResourceByEmployeeID", 2090,
-        OpusAppVer.Opus70, 1792, OpusBuild.Max)]
+        OpusAppVer.Opus70, 1792, OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeResourceByEmployeeID()
         {
             // This procedure is tagged from the 7.0 version at build 1792, later than the other
@@ -240,7 +240,7 @@ namespace OPUS.DataAccess
         /// Select employee resource list
         /// </summary>
         [OpusDB("SelectEmployeeResourceList", 2100,
-        OpusAppVer.Opus60, 0, OpusBuild.Max)]
+        OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectEmployeeResourceList()
         {
             SP sp = new SP("SelectEmployeeResourceList", OpusAppVer.Opus60, 0, "");
@@ -275,7 +275,7 @@ namespace OPUS.DataAccess
         /// <param name="Priority">Decimal; Priority.</param>
         /// <returns>void.</returns>
         [OpusDB("InsertEmployeeResource", 2140,
-        OpusAppVer.Opus62, 1617, OpusBuild.Max)]
+        OpusAppVer.Opus62, 1617, OPUS.Main.OpusBuild.General)]
         public SP InsertEmployeeResource()
         {
             // Tagged from the 6.2 version at build 1617, while the delete counterpart is available
@@ -308,7 +308,7 @@ namespace OPUS.DataAccess
         /// <param name="Priority">Decimal; Priority.</param>
         /// <returns>void.</returns>
         [OpusDB("UpdateEmployeeResource", 2145,
-        OpusAppVer.Opus62, 1617, OpusBuild.Max)]
+        OpusAppVer.Opus62, 1617, OPUS.Main.OpusBuild.General)]
         public SP UpdateEmployeeResource()
         {
             SP sp = new SP("UpdateEmployeeResource", OpusAppVer.Opus62, 1617, "");
@@ -339,7 +339,7 @@ namespace OPUS.DataAccess
         /// <param name="Resource_ID">Integer; ID of the resource.</param>
         /// <returns>void.</returns>
         [OpusDB("DeleteEmployeeResource", 2150,
-        OpusAppVer.Opus60, 0, OpusBuild.Max)]
+        OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteEmployeeResource()
         {
             SP sp = new SP("DeleteEmployeeResource", OpusAppVer.Opus60, 0, "");
@@ -369,7 +369,7 @@ namespace OPUS.DataAccess
         /// </summary>
         /// <param name="PriceList_GUID">Unique identifier for a record in RecordTextView table.</param>
         [OpusDB("SelectRecordTextView", 2160,
-        OpusAppVer.Opus60, 0, OpusBuild.Max)]
+        OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectRecordTextView()
         {
             SP sp = new SP("SelectRecordTextView", OpusAppVer.Opus60, 0, "");
@@ -396,7 +396,7 @@ namespace OPUS.DataAccess
         }
 
         [OpusDB("SelectMaterialBondingColor", 2161,
-        OpusAppVer.Opus60, 1293, OpusBuild.Max)]
+        OpusAppVer.Opus60, 1293, OPUS.Main.OpusBuild.General)]
         public SP SelectMaterialBondingColor()
         {
             // The 1293 build tag here is a minimum only. There is no upper bound, so the procedure
@@ -487,7 +487,7 @@ namespace OPUS.DataAccess
         /// <param name="EventValue">Only used at ControlProgram</param>
         /// <returns>Number of affected rows.</returns>
         [OpusDB("InsertRecordTextView", 2176,
-        OpusAppVer.Opus71, 2911, OpusBuild.Max)]
+        OpusAppVer.Opus71, 2911, OPUS.Main.OpusBuild.General)]
         public SP InsertRecordTextView()
         {
             //
@@ -582,7 +582,7 @@ namespace OPUS.DataAccess
         /// <param name="TS_Treatment">Timestamp.</param>
         /// <returns>Number of affected rows.</returns>
         [OpusDB("DeleteRecordTextView", 2180,
-        OpusAppVer.Opus71, 2895, OpusBuild.Max)]
+        OpusAppVer.Opus71, 2895, OPUS.Main.OpusBuild.General)]
         public SP DeleteRecordTextView()
         {
             // The delete is tagged from build 2895, while insert and update are tagged from 2911.
@@ -648,7 +648,7 @@ namespace OPUS.DataAccess
         /// <param name="EventValue">Only used at ControlProgram</param>
         /// <returns>Number of affected rows.</returns>
         [OpusDB("UpdateRecordTextView", 2190,
-        OpusAppVer.Opus71, 2911, OpusBuild.Max)]
+        OpusAppVer.Opus71, 2911, OPUS.Main.OpusBuild.General)]
         public SP UpdateRecordTextView()
         {
             SP sp = new SP("UpdateRecordTextView", OpusAppVer.Opus71, 2911, "");

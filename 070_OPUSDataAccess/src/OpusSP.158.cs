@@ -14,7 +14,7 @@ namespace OPUS.DataAccess
     /// The attribute and the SP constructor repeat the name, app version and build number; they
     /// must match for the upgrade to register this procedure.
     /// </summary>
-    [OpusDB("DeleteBonding", 2170, OpusAppVer.Opus60, 0, OpusBuild.Public)]
+    [OpusDB("DeleteBonding", 2170, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
     public SP DeleteBonding()
     {
       SP sp = new SP("DeleteBonding", OpusAppVer.Opus60, 0);
@@ -38,7 +38,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("DeleteEtch", 2171, OpusAppVer.Opus60, 0, OpusBuild.Public)]
+    [OpusDB("DeleteEtch", 2171, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
     public SP DeleteEtch()
     {
       SP sp = new SP("DeleteEtch", OpusAppVer.Opus60, 0);
@@ -59,7 +59,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("UpdateBonding", 2172, OpusAppVer.Opus60, 0, OpusBuild.Public)]
+    [OpusDB("UpdateBonding", 2172, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
     public SP UpdateBonding()
     {
       SP sp = new SP("UpdateBonding", OpusAppVer.Opus60, 0);
@@ -83,7 +83,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("UpdateEtch", 2173, OpusAppVer.Opus60, 0, OpusBuild.Public)]
+    [OpusDB("UpdateEtch", 2173, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
     public SP UpdateEtch()
     {
       SP sp = new SP("UpdateEtch", OpusAppVer.Opus60, 0);
@@ -106,7 +106,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("InsertBonding", 2174, OpusAppVer.Opus60, 0, OpusBuild.Public)]
+    [OpusDB("InsertBonding", 2174, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
     public SP InsertBonding()
     {
       SP sp = new SP("InsertBonding", OpusAppVer.Opus60, 0);
@@ -130,7 +130,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("InsertEtch", 2175, OpusAppVer.Opus60, 0, OpusBuild.Public)]
+    [OpusDB("InsertEtch", 2175, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
     public SP InsertEtch()
     {
       SP sp = new SP("InsertEtch", OpusAppVer.Opus60, 0);
@@ -152,7 +152,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("SelectJournalDataByPatientID", 2231, OpusAppVer.Opus60, 0x468, OpusBuild.Public)]
+    [OpusDB("SelectJournalDataByPatientID", 2231, OpusAppVer.Opus60, 0x468, OPUS.Main.OpusBuild.General)]
     public SP SelectJournalDataByPatientID()
     {
       SP sp = new SP("SelectJournalDataByPatientID", OpusAppVer.Opus60, 0x468);
@@ -177,7 +177,7 @@ namespace OPUS.DataAccess
 
 
 
-    [OpusDB("DeleteJournalDataByPatientID", 2232, OpusAppVer.Opus60, 0, OpusBuild.Public)]
+    [OpusDB("DeleteJournalDataByPatientID", 2232, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
     public SP DeleteJournalDataByPatientID()
     {
       SP sp = new SP("DeleteJournalDataByPatientID", OpusAppVer.Opus60, 0);
@@ -205,7 +205,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("SelectJournalButtonSetupByEmployeeID", 2233, OpusAppVer.Opus60, 0, OpusBuild.Public)]
+    [OpusDB("SelectJournalButtonSetupByEmployeeID", 2233, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
     public SP SelectJournalButtonSetupByEmployeeID()
     {
       SP sp = new SP("SelectJournalButtonSetupByEmployeeID", OpusAppVer.Opus60, 0);
@@ -226,7 +226,7 @@ namespace OPUS.DataAccess
     #endregion
 
 
-    [OpusDB("SelectTodayList", 2240, OpusAppVer.Opus71, 2941, OpusBuild.Public)]
+    [OpusDB("SelectTodayList", 2240, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General)]
     public SP SelectTodayList()
     {
 
@@ -348,7 +348,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("SelectWorkPeriodList", 2250, OpusAppVer.Opus71, 2962, OpusBuild.Public)]
+    [OpusDB("SelectWorkPeriodList", 2250, OpusAppVer.Opus71, 2962, OPUS.Main.OpusBuild.General)]
     public SP SelectWorkPeriodList()
     {
       SP sp = new SP("SelectWorkPeriodList", OpusAppVer.Opus71, 2962);
@@ -434,7 +434,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("SelectWorkPeriodListCallcenter", 2251, OpusAppVer.Opus71, 2962, OpusBuild.Public)]
+    [OpusDB("SelectWorkPeriodListCallcenter", 2251, OpusAppVer.Opus71, 2962, OPUS.Main.OpusBuild.General)]
     public SP SelectWorkPeriodListCallcenter()
     {
       SP sp = new SP("SelectWorkPeriodListCallcenter", OpusAppVer.Opus71, 2962);

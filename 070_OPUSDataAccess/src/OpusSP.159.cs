@@ -1,6 +1,6 @@
 using System;
 using OPUS.Main;
-using OPUS.DataAccess.DBManager;
+using static OPUS.DataAccess.DBManager;
 
 namespace OPUS.DataAccess
 {
@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// are repeated in the SP constructor below, so a change to one must be mirrored in the
         /// other.
         /// </summary>
-        [OpusDB("SelectEmptyWorkingHour", 2296, OpusAppVer.Opus60, 1209, OpusBuild.All)]
+        [OpusDB("SelectEmptyWorkingHour", 2296, OpusAppVer.Opus60, 1209, OPUS.Main.OpusBuild.General)]
         public SP SelectEmptyWorkingHour()
         {
             SP Cmd = new SP("SelectEmptyWorkingHour", OpusAppVer.Opus60, 1209, "");
@@ -87,7 +87,7 @@ namespace OPUS.DataAccess
             return Cmd;
         }
 
-        [OpusDB("SelectEmptyEmployee", 2297, OpusAppVer.Opus60, 1331, OpusBuild.All)]
+        [OpusDB("SelectEmptyEmployee", 2297, OpusAppVer.Opus60, 1331, OPUS.Main.OpusBuild.General)]
         public SP SelectEmptyEmployee()
         {
             SP Cmd = new SP("SelectEmptyEmployee", OpusAppVer.Opus60, 1331, "");
@@ -254,7 +254,7 @@ namespace OPUS.DataAccess
             return Cmd;
         }
 
-        [OpusDB("SelectWorkDayList", 2270, OpusAppVer.Opus60, 1253, OpusBuild.All)]
+        [OpusDB("SelectWorkDayList", 2270, OpusAppVer.Opus60, 1253, OPUS.Main.OpusBuild.General)]
         public SP SelectWorkDayList()
         {
             SP Cmd = new SP("SelectWorkDayList", OpusAppVer.Opus60, 1253, "");
@@ -323,7 +323,7 @@ namespace OPUS.DataAccess
             return Cmd;
         }
 
-        [OpusDB("SelectWorkPeriodDynamic", 2280, OpusAppVer.Opus71, 2958, OpusBuild.All)]
+        [OpusDB("SelectWorkPeriodDynamic", 2280, OpusAppVer.Opus71, 2958, OPUS.Main.OpusBuild.General)]
         public SP SelectWorkPeriodDynamic()
         {
             SP Cmd = new SP("SelectWorkPeriodDynamic", OpusAppVer.Opus71, 2958, "");

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// constructor carry the same version bounds, so which script is used depends on those
         /// values. Change them in both places together.
         /// </summary>
-        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 1257, OpusBuild.All, OpusAppVer.Opus60, 1404)]
+        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 1257, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1404)]
         public SP UpdatePatient1404()
         {
             // The constructor repeats the program and database build values from the attribute
@@ -229,7 +229,7 @@ namespace OPUS.DataAccess
         /// This method builds the earlier script. Its lower program build is 0, where
         /// UpdatePatient1404 uses 1257.
         /// </summary>
-        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus60, 1090)]
+        [OpusDB("UpdatePatient", 670, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1090)]
         public SP UpdatePatient1090()
         {
             // The version values must stay equal to those in the attribute above.

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
     /// </summary> 
     internal partial class OpusSP 
     {
-        [OpusDB("SelectWorkPeriodDynamicCallcenter", 2283, OpusAppVer.Opus71, 2958, OpusBuild.AllBuild)]
+        [OpusDB("SelectWorkPeriodDynamicCallcenter", 2283, OpusAppVer.Opus71, 2958, OPUS.Main.OpusBuild.General)]
         public SP SelectWorkPeriodDynamicCallcenter()
         {
 
@@ -117,7 +117,7 @@ namespace OPUS.DataAccess
         /// batches, as fixed-order result sets. Because of the INNER JOINs, a period without a
         /// matching resource yields empty optional sets.
         /// </summary>
-        [OpusDB("SelectWorkPeriodDynamicByID", 2281, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("SelectWorkPeriodDynamicByID", 2281, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectWorkPeriodDynamicByID()
         {
 
@@ -165,7 +165,7 @@ namespace OPUS.DataAccess
             return sparam;
         }
 
-        [OpusDB("DeleteWorkPeriod", 2282, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("DeleteWorkPeriod", 2282, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteWorkPeriod()
         {
 
@@ -190,7 +190,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("InsertWorkPeriod", 2285, OpusAppVer.Opus62, 1526, OpusBuild.AllBuild)]
+        [OpusDB("InsertWorkPeriod", 2285, OpusAppVer.Opus62, 1526, OPUS.Main.OpusBuild.General)]
         public SP InsertWorkPeriod()
         {
 
@@ -247,7 +247,7 @@ namespace OPUS.DataAccess
         /// when the timestamp check blocked the update, so the caller must compare the returned
         /// timestamp or the row count.
         /// </summary>
-        [OpusDB("UpdateWorkPeriod", 2286, OpusAppVer.Opus62, 1526, OpusBuild.AllBuild)]
+        [OpusDB("UpdateWorkPeriod", 2286, OpusAppVer.Opus62, 1526, OPUS.Main.OpusBuild.General)]
         public SP UpdateWorkPeriod()
         {
 
@@ -291,7 +291,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("InsertSchemaBatch", 2287, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("InsertSchemaBatch", 2287, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertSchemaBatch()
         {
 
@@ -325,7 +325,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("GenerateWorkSchema", 2288, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("GenerateWorkSchema", 2288, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP GenerateWorkSchema()
         {
 
@@ -408,7 +408,7 @@ namespace OPUS.DataAccess
         /// Returns the IDs of the employee's work periods. An empty result means the employee has
         /// none.
         /// </summary>
-        [OpusDB("SelectIfExistWorkPeriodByEmployeeID", 2289, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("SelectIfExistWorkPeriodByEmployeeID", 2289, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectIfExistWorkPeriodByEmployeeID()
         {
 
@@ -434,7 +434,7 @@ namespace OPUS.DataAccess
         /// SelectTreatmentSchedularPriceList repeats the same list, so the two have to be changed
         /// together.
         /// </summary>
-        [OpusDB("SelectTreatmentCodeList", 2310, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("SelectTreatmentCodeList", 2310, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectTreatmentCodeList()
         {
 
@@ -463,7 +463,7 @@ namespace OPUS.DataAccess
         
 
      
-        [OpusDB("InsertlnkBookingTreatment", 2340, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("InsertlnkBookingTreatment", 2340, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertlnkBookingTreatment()
         {
 
@@ -504,7 +504,7 @@ namespace OPUS.DataAccess
         /// Overwrites every column of the link row, then returns it. An unknown ID updates nothing
         /// and returns an empty set.
         /// </summary>
-        [OpusDB("UpdatelnkBookingTreatment", 2341, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("UpdatelnkBookingTreatment", 2341, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdatelnkBookingTreatment()
         {
 
@@ -543,7 +543,7 @@ namespace OPUS.DataAccess
         }
 
     
-        [OpusDB("DeletelnkBookingTreatment", 2350, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("DeletelnkBookingTreatment", 2350, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeletelnkBookingTreatment()
         {
 
@@ -570,7 +570,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Returns every treatment flagged for use in the scheduler.
         /// </summary>
-        [OpusDB("SelectTreatmentSchedularList", 2360, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("SelectTreatmentSchedularList", 2360, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectTreatmentSchedularList()
         {
 
@@ -602,7 +602,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Returns TreatmentCode and then Treatment as two result sets, in that order.
         /// </summary>
-        [OpusDB("SelectTreatmentSchedularDynamic", 2370, OpusAppVer.Opus60, 0, OpusBuild.AllBuild)]
+        [OpusDB("SelectTreatmentSchedularDynamic", 2370, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectTreatmentSchedularDynamic()
         {
 
@@ -638,7 +638,7 @@ namespace OPUS.DataAccess
         /// and then the per-treatment prices. The prices include only surface-less rows belonging
         /// to an active type-1 price list.
         /// </summary>
-        [OpusDB("SelectTreatmentSchedularPriceList", 2380, OpusAppVer.Opus60, 1154, OpusBuild.AllBuild)]
+        [OpusDB("SelectTreatmentSchedularPriceList", 2380, OpusAppVer.Opus60, 1154, OPUS.Main.OpusBuild.General)]
         public SP SelectTreatmentSchedularPriceList()
         {
 

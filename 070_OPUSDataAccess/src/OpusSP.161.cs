@@ -2,7 +2,6 @@ using System;
 using System.Data.SqlClient;
 using System.Windows.Forms;
 
-using Opus.DataAccess;
 using OPUS.Main;
 
 
@@ -12,12 +11,11 @@ namespace OPUS.DataAccess
     /// Each public method returns one stored procedure as an SP holding its CREATE PROCEDURE text.
     /// Nothing is executed here.
     /// </summary>
-    class OpusSP
+    partial class OpusSP
     {
         /// <summary>
         /// Working buffer that each builder overwrites and then copies into sp.CommandLine.
         /// </summary>
-        private String _commandLine;
 
         #region Recall
 
@@ -29,7 +27,7 @@ namespace OPUS.DataAccess
         /// upgrading.
         /// </summary>
         [OpusDB("SelectRecallSetupByPatientID", 5600,
-            OpusAppVer.Opus60, 1122, OpusBuild.Max)]
+            OpusAppVer.Opus60, 1122, OPUS.Main.OpusBuild.General)]
         public SP SelectRecallSetupByPatientID()
         {
             // Each builder resets the shared _commandLine field before building, so text from an
@@ -84,7 +82,7 @@ namespace OPUS.DataAccess
         #region InsertRecallSetting
 
         [OpusDB("InsertRecallSetting", 5610,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertRecallSetting()
         {
             SP sp = new SP("InsertRecallSetting", OpusAppVer.Opus60, 0, "");
@@ -123,7 +121,7 @@ namespace OPUS.DataAccess
         #region UpdateRecallSetting
 
         [OpusDB("UpdateRecallSetting", 5615,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdateRecallSetting()
         {
             SP sp = new SP("UpdateRecallSetting", OpusAppVer.Opus60, 0, "");
@@ -165,7 +163,7 @@ namespace OPUS.DataAccess
         #region DeleteRecallSetting
 
         [OpusDB("DeleteRecallSetting", 5618,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteRecallSetting()
         {
             SP sp = new SP("DeleteRecallSetting", OpusAppVer.Opus60, 0, "");
@@ -195,7 +193,7 @@ namespace OPUS.DataAccess
         #region InsertRecall
 
         [OpusDB("InsertRecall", 5620,
-            OpusAppVer.Opus71, 2794, OpusBuild.Max)]
+            OpusAppVer.Opus71, 2794, OPUS.Main.OpusBuild.General)]
         public SP InsertRecall()
         {
             // The build number 2794 matches the value in the attribute. The attribute and this
@@ -258,7 +256,7 @@ namespace OPUS.DataAccess
         #region UpdateRecall
 
         [OpusDB("UpdateRecall", 5625,
-            OpusAppVer.Opus71, 2794, OpusBuild.Max)]
+            OpusAppVer.Opus71, 2794, OPUS.Main.OpusBuild.General)]
         public SP UpdateRecall()
         {
             SP sp = new SP("UpdateRecall", OpusAppVer.Opus71, 2794, "");
@@ -320,7 +318,7 @@ namespace OPUS.DataAccess
         #region DeleteRecall
 
         [OpusDB("DeleteRecall", 5628,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteRecall()
         {
             SP sp = new SP("DeleteRecall", OpusAppVer.Opus60, 0, "");
@@ -347,7 +345,7 @@ namespace OPUS.DataAccess
         #region InsertRecallTimeDesires
 
         [OpusDB("InsertRecallTimeDesires", 5630,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertRecallTimeDesires()
         {
             SP sp = new SP("InsertRecallTimeDesires", OpusAppVer.Opus60, 0, "");
@@ -383,7 +381,7 @@ namespace OPUS.DataAccess
         #region UpdateRecallTimeDesires
 
         [OpusDB("UpdateRecallTimeDesires", 5635,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP UpdateRecallTimeDesires()
         {
             SP sp = new SP("UpdateRecallTimeDesires", OpusAppVer.Opus60, 0, "");
@@ -420,7 +418,7 @@ namespace OPUS.DataAccess
         #region DeleteRecallTimeDesires
 
         [OpusDB("DeleteRecallTimeDesires", 5638,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeleteRecallTimeDesires()
         {
             SP sp = new SP("DeleteRecallTimeDesires", OpusAppVer.Opus60, 0, "");
@@ -445,7 +443,7 @@ namespace OPUS.DataAccess
         #region InsertlnkRecallPatient
 
         [OpusDB("InsertlnkRecallPatient", 5640,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP InsertlnkRecallPatient()
         {
             SP sp = new SP("InsertlnkRecallPatient", OpusAppVer.Opus60, 0, "");
@@ -474,7 +472,7 @@ namespace OPUS.DataAccess
         #region DeletelnkRecallPatient
 
         [OpusDB("DeletelnkRecallPatient", 5648,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP DeletelnkRecallPatient()
         {
             SP sp = new SP("DeletelnkRecallPatient", OpusAppVer.Opus60, 0, "");
@@ -503,7 +501,7 @@ namespace OPUS.DataAccess
         #region SelectRecallPatientsByEmployeeID 
 
         [OpusDB("SelectRecallPatientsByEmployeeID", 5649,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectRecallPatientsByEmployeeID()
         {
             SP sp = new SP("SelectRecallPatientsByEmployeeID", OpusAppVer.Opus60, 0, "");
@@ -541,7 +539,7 @@ namespace OPUS.DataAccess
         #region SelectRecallPatientsByPatientID
 
         [OpusDB("SelectRecallPatientsByPatientID", 5650,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectRecallPatientsByPatientID()
         {
             SP sp = new SP("SelectRecallPatientsByPatientID", OpusAppVer.Opus60, 0, "");
@@ -595,7 +593,7 @@ namespace OPUS.DataAccess
         #region SelectNewOPUSID
 
         [OpusDB("SelectNewOPUSID", 5005,
-            OpusAppVer.Opus60, 0, OpusBuild.Max)]
+            OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public SP SelectNewOPUSID()
         {
             SP sp = new SP("SelectNewOPUSID", OpusAppVer.Opus60, 0, "");

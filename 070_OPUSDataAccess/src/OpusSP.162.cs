@@ -5,7 +5,7 @@ namespace OPUS.DataAccess
     internal partial class OpusSP
     {
 		#region UpdateBusinessOPUSID
-		[OpusDB("UpdateBusinessOPUSID", 5006, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("UpdateBusinessOPUSID", 5006, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP UpdateBusinessOPUSID()
   		{
   			// The version and build passed here repeat the ones in the attribute, and both must be
@@ -29,7 +29,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region UpdateEmployeeOPUSID
-		[OpusDB("UpdateEmployeeOPUSID", 5007, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("UpdateEmployeeOPUSID", 5007, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP UpdateEmployeeOPUSID()
   		{
   			SP UpdateEmployeeOPUSIDSP = new SP("UpdateEmployeeOPUSID", OpusAppVer.Opus60 , 0, "");
@@ -49,7 +49,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectPermissionIntViewList
-		[OpusDB("SelectPermissionIntViewList", 5445, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("SelectPermissionIntViewList", 5445, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP SelectPermissionIntViewList()
   		{
   			SP SelectPermissionIntViewListSP = new SP("SelectPermissionIntViewList", OpusAppVer.Opus60 , 0, "");
@@ -66,7 +66,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectSettingDynamicBySettingGroup
-		[OpusDB("SelectSettingDynamicBySettingGroup", 2390, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("SelectSettingDynamicBySettingGroup", 2390, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP SelectSettingDynamicBySettingGroup()
   		{
   			SP SelectSettingDynamicBySettingGroupSP = new SP("SelectSettingDynamicBySettingGroup", OpusAppVer.Opus60 , 0, "");
@@ -87,7 +87,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectApplicationPermissionList
-		[OpusDB("SelectApplicationPermissionList", 1375, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("SelectApplicationPermissionList", 1375, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP SelectApplicationPermissionList()
   		{
   			SP SelectApplicationPermissionListSP = new SP("SelectApplicationPermissionList", OpusAppVer.Opus60 , 0, "");
@@ -109,7 +109,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectEmployeePermissionList
-		[OpusDB("SelectEmployeePermissionList", 1376, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("SelectEmployeePermissionList", 1376, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP SelectEmployeePermissionList()
   		{
   			SP SelectEmployeePermissionListSP = new SP("SelectEmployeePermissionList", OpusAppVer.Opus60 , 0, "");
@@ -135,7 +135,7 @@ namespace OPUS.DataAccess
 		/// This procedure is tied to a later version and build than the employee and application
 		/// permission lists.
 		/// </summary>
-		[OpusDB("SelectBusinessPermissionList", 1377, OpusAppVer.Opus62 , 1546 , OpusBuild.All)]
+		[OpusDB("SelectBusinessPermissionList", 1377, OpusAppVer.Opus62 , 1546 , OPUS.Main.OpusBuild.General)]
   		public SP SelectBusinessPermissionList()
   		{
   			SP SelectBusinessPermissionListSP = new SP("SelectBusinessPermissionList", OpusAppVer.Opus62 , 1546, "");
@@ -157,7 +157,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectHealth
-		[OpusDB("SelectHealth", 535, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("SelectHealth", 535, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP SelectHealth()
   		{
   			SP SelectHealthSP = new SP("SelectHealth", OpusAppVer.Opus60 , 0, "");
@@ -182,7 +182,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectHealthField
-		[OpusDB("SelectHealthField", 555, OpusAppVer.Opus71 , 2783 , OpusBuild.All)]
+		[OpusDB("SelectHealthField", 555, OpusAppVer.Opus71 , 2783 , OPUS.Main.OpusBuild.General)]
   		public SP SelectHealthField()
   		{
   			SP SelectHealthFieldSP = new SP("SelectHealthField", OpusAppVer.Opus71 , 2783, "");
@@ -206,7 +206,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region UpdateNBHealth
-		[OpusDB("UpdateNBHealth", 556, OpusAppVer.Opus60 , 1147 , OpusBuild.All)]
+		[OpusDB("UpdateNBHealth", 556, OpusAppVer.Opus60 , 1147 , OPUS.Main.OpusBuild.General)]
   		public SP UpdateNBHealth()
   		{
   			SP UpdateNBHealthSP = new SP("UpdateNBHealth", OpusAppVer.Opus60 , 1147, "");
@@ -257,7 +257,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region InsertGuardian
-		[OpusDB("InsertGuardian", 5700, OpusAppVer.Opus71 , 3096 , OpusBuild.All)]
+		[OpusDB("InsertGuardian", 5700, OpusAppVer.Opus71 , 3096 , OPUS.Main.OpusBuild.General)]
   		public SP InsertGuardian()
   		{
   			SP InsertGuardianSP = new SP("InsertGuardian", OpusAppVer.Opus71 , 3096, "");
@@ -349,7 +349,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region UpdateGuardian
-		[OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus71 , 3096 , OpusBuild.All)]
+		[OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus71 , 3096 , OPUS.Main.OpusBuild.General)]
   		public SP UpdateGuardian()
   		{
   			SP UpdateGuardianSP = new SP("UpdateGuardian", OpusAppVer.Opus71 , 3096, "");
@@ -435,7 +435,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectGuardians
-		[OpusDB("SelectGuardians", 5702, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("SelectGuardians", 5702, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP SelectGuardians()
   		{
   			SP SelectGuardiansSP = new SP("SelectGuardians", OpusAppVer.Opus60 , 0, "");
@@ -462,7 +462,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectGuardianByID
-		[OpusDB("SelectGuardianByID", 5699, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("SelectGuardianByID", 5699, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP SelectGuardianByID()
   		{
   			SP SelectGuardianByIDSP = new SP("SelectGuardianByID", OpusAppVer.Opus60 , 0, "");
@@ -490,7 +490,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region DeleteGuardian
-		[OpusDB("DeleteGuardian", 5703, OpusAppVer.Opus62 , 1500 , OpusBuild.All)]
+		[OpusDB("DeleteGuardian", 5703, OpusAppVer.Opus62 , 1500 , OPUS.Main.OpusBuild.General)]
   		public SP DeleteGuardian()
   		{
   			SP DeleteGuardianSP = new SP("DeleteGuardian", OpusAppVer.Opus62 , 1500, "");
@@ -528,7 +528,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region InsertAdultGuardianship
-		[OpusDB("InsertAdultGuardianship", 5704, OpusAppVer.Opus71 , 3078 , OpusBuild.All)]
+		[OpusDB("InsertAdultGuardianship", 5704, OpusAppVer.Opus71 , 3078 , OPUS.Main.OpusBuild.General)]
   		public SP InsertAdultGuardianship()
   		{
   			SP InsertAdultGuardianshipSP = new SP("InsertAdultGuardianship", OpusAppVer.Opus71 , 3078, "");
@@ -565,7 +565,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region UpdateAdultGuardianship
-		[OpusDB("UpdateAdultGuardianship", 5705, OpusAppVer.Opus71 , 3078 , OpusBuild.All)]
+		[OpusDB("UpdateAdultGuardianship", 5705, OpusAppVer.Opus71 , 3078 , OPUS.Main.OpusBuild.General)]
   		public SP UpdateAdultGuardianship()
   		{
   			SP UpdateAdultGuardianshipSP = new SP("UpdateAdultGuardianship", OpusAppVer.Opus71 , 3078, "");
@@ -599,7 +599,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectAdultGuardianshipsByPatientID
-		[OpusDB("SelectAdultGuardianshipsByPatientID", 5706, OpusAppVer.Opus71 , 3078 , OpusBuild.All)]
+		[OpusDB("SelectAdultGuardianshipsByPatientID", 5706, OpusAppVer.Opus71 , 3078 , OPUS.Main.OpusBuild.General)]
   		public SP SelectAdultGuardianshipsByPatientID()
   		{
   			SP SelectAdultGuardianshipsByPatientIDSP = new SP("SelectAdultGuardianshipsByPatientID", OpusAppVer.Opus71 , 3078, "");
@@ -619,7 +619,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region DeleteAdultGuardianship
-		[OpusDB("DeleteAdultGuardianship", 5707, OpusAppVer.Opus71 , 3078 , OpusBuild.All)]
+		[OpusDB("DeleteAdultGuardianship", 5707, OpusAppVer.Opus71 , 3078 , OPUS.Main.OpusBuild.General)]
   		public SP DeleteAdultGuardianship()
   		{
   			SP DeleteAdultGuardianshipSP = new SP("DeleteAdultGuardianship", OpusAppVer.Opus71 , 3078, "");
@@ -640,7 +640,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region InsertActorGroup
-		[OpusDB("InsertActorGroup", 5709, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("InsertActorGroup", 5709, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP InsertActorGroup()
   		{
   			SP InsertActorGroupSP = new SP("InsertActorGroup", OpusAppVer.Opus60 , 0, "");
@@ -671,7 +671,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region UpdateActorGroup
-		[OpusDB("UpdateActorGroup", 5717, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("UpdateActorGroup", 5717, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP UpdateActorGroup()
   		{
   			SP UpdateActorGroupSP = new SP("UpdateActorGroup", OpusAppVer.Opus60 , 0, "");
@@ -697,7 +697,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectActorGroups
-		[OpusDB("SelectActorGroups", 5710, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("SelectActorGroups", 5710, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP SelectActorGroups()
   		{
   			SP SelectActorGroupsSP = new SP("SelectActorGroups", OpusAppVer.Opus60 , 0, "");
@@ -727,7 +727,7 @@ namespace OPUS.DataAccess
   		}
 		#endregion
 		#region SelectActorGroupsByActorID
-		[OpusDB("SelectActorGroupsByActorID", 5711, OpusAppVer.Opus60 , 0 , OpusBuild.All)]
+		[OpusDB("SelectActorGroupsByActorID", 5711, OpusAppVer.Opus60 , 0 , OPUS.Main.OpusBuild.General)]
   		public SP SelectActorGroupsByActorID()
   		{
   			SP SelectActorGroupsByActorIDSP = new SP("SelectActorGroupsByActorID", OpusAppVer.Opus60 , 0, "");

@@ -6,7 +6,7 @@ namespace OPUS.DataAccess
 	/// Each method returns the CREATE script for one stored procedure together with its version
 	/// metadata. Nothing here executes the script.
 	/// </summary>
-	internal class OpusSP
+	internal partial class OpusSP
 	{
 		#region SP SelectSocialInsuranceByID (Opus60)
 
@@ -14,13 +14,12 @@ namespace OPUS.DataAccess
 		/// This field is shared scratch space for the string-built procedures. Each method resets
 		/// it before appending, so calls must not overlap on the same instance.
 		/// </summary>
-		private string _commandLine;
 
 		/// <summary>
 		/// The attribute and the SP constructor repeat the same name, version and number. Keep the
 		/// two in step when changing either one.
 		/// </summary>
-		[OpusDB("SelectSocialInsuranceByID", 2512, OpusAppVer.Opus60, 0, OpusBuild.Undefined)]
+		[OpusDB("SelectSocialInsuranceByID", 2512, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 			public SP SelectSocialInsuranceByID()
 		{
 			SP retVal = new SP("SelectSocialInsuranceByID", OpusAppVer.Opus60, 0, "");
@@ -52,7 +51,7 @@ namespace OPUS.DataAccess
 
 		#region SP SelectSocialInsuranceDynamic (Opus62)
 
-		[OpusDB("SelectSocialInsuranceDynamic", 2513, OpusAppVer.Opus62, 1500, OpusBuild.Undefined)]
+		[OpusDB("SelectSocialInsuranceDynamic", 2513, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General)]
 			public SP SelectSocialInsuranceDynamic()
 		{
 			SP retVal = new SP("SelectSocialInsuranceDynamic", OpusAppVer.Opus62, 1500, "");
@@ -87,7 +86,7 @@ namespace OPUS.DataAccess
 
 		#region SP SelectSocialInsuranceDynamicByID (Opus62)
 
-		[OpusDB("SelectSocialInsuranceDynamicByID", 2514, OpusAppVer.Opus62, 1500, OpusBuild.Undefined)]
+		[OpusDB("SelectSocialInsuranceDynamicByID", 2514, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General)]
 		public SP SelectSocialInsuranceDynamicByID()
 		{
 			SP retVal = new SP("SelectSocialInsuranceDynamicByID", OpusAppVer.Opus62, 1500, "");
@@ -123,7 +122,7 @@ namespace OPUS.DataAccess
 
 		#region SP InsertCustomer (Opus71)
 
-		[OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2920, OpusBuild.Undefined)]
+		[OpusDB("InsertCustomer", 2540, OpusAppVer.Opus71, 2920, OPUS.Main.OpusBuild.General)]
 		public SP InsertCustomer()
 		{
 			SP retVal = new SP("InsertCustomer", OpusAppVer.Opus71, 2920, "");
@@ -383,7 +382,7 @@ namespace OPUS.DataAccess
 
 		#region SP UpdateCustomer (Opus71)
 
-		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2920, OpusBuild.Undefined)]
+		[OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus71, 2920, OPUS.Main.OpusBuild.General)]
 		public SP UpdateCustomer()
 		{
 			SP retVal = new SP("UpdateCustomer", OpusAppVer.Opus71, 2920, "");
@@ -643,7 +642,7 @@ namespace OPUS.DataAccess
 		/// stale timestamp therefore deletes zero rows without raising an error, and NOCOUNT OFF
 		/// lets the caller see that count.
 		/// </summary>
-		[OpusDB("DeleteCustomer", 2542, OpusAppVer.Opus60, 0, OpusBuild.Undefined)]
+		[OpusDB("DeleteCustomer", 2542, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP DeleteCustomer()
 		{
 			SP retVal = new SP("DeleteCustomer", OpusAppVer.Opus60, 0, "");

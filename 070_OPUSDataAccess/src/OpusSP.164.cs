@@ -3,7 +3,7 @@ using OPUS.Main;
 
 namespace OPUS.DataAccess {
   partial class OpusSP {
-    [OpusDB("SelectGhostBookingDynamic", 0xA46, OpusAppVer.Opus71, 0xB69, OpusBuild.Latest)]
+    [OpusDB("SelectGhostBookingDynamic", 0xA46, OpusAppVer.Opus71, 0xB69, OPUS.Main.OpusBuild.General)]
     public SP SelectGhostBookingDynamic() {
       SP resultValue = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus71, 0xB69, "");
       // _commandLine is a field, not a local, so it is reset here; otherwise text from an earlier

@@ -1,9 +1,6 @@
 using System;
 using System.Text;
 using OPUS.Main;
-using OPUS.UDC;
-using OPUS.Core;
-using OPUS.DataHandling;
 using OPUS.BusinessLogic;
 using Microsoft.SqlServer.Management.Smo;
 using System.Windows.Forms;
@@ -16,21 +13,20 @@ namespace OPUS.DataAccess
     /// an SP whose CommandLine holds the full script text, so the SQL inside the strings is what
     /// actually runs on the server.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// Shared by the methods that build scripts with string concatenation. Each such method
         /// resets it to empty before appending, so text from an earlier call never leaks into the
         /// next script.
         /// </summary>
-        private string _commandLine;
 
         /// <summary>
         /// Select ghost bookings registered within the selected date period,
         /// optionally with their periods, appointments, treatments, records,
         /// booking history and execute orders.
         /// </summary>
-        [OpusDB("SelectGhostBookingDynamicWithinDates", (short)2631, OpusAppVer.Opus71, (short)2941, OpusBuild.Max)]
+        [OpusDB("SelectGhostBookingDynamicWithinDates", (short)2631, OpusAppVer.Opus71, (short)2941, OPUS.Main.OpusBuild.General)]
         
         public SP SelectGhostBookingDynamicWithinDates()
         {
@@ -289,7 +285,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectGhostBookingByID", (short)2635, OpusAppVer.Opus60, (short)1183, OpusBuild.Max)]
+        [OpusDB("SelectGhostBookingByID", (short)2635, OpusAppVer.Opus60, (short)1183, OPUS.Main.OpusBuild.General)]
         public SP SelectGhostBookingByID()
         {
             // This procedure always returns three result sets: the ghost booking, its periods
@@ -337,7 +333,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertGhostBooking", (short) 2640, OpusAppVer.Opus71, (short) 2598, OpusBuild.Max)]
+        [OpusDB("InsertGhostBooking", (short) 2640, OpusAppVer.Opus71, (short) 2598, OPUS.Main.OpusBuild.General)]
         public SP InsertGhostBooking()
         {
             // Builds an insert that writes one BaseBookingObject row and then the matching

@@ -3,7 +3,6 @@ using System.ComponentModel;
 using System.Windows.Forms;
 using Microsoft.SqlServer.Management.Smo;
 using System.Data.SqlClient;
-using OPUS.Utils;
 
 namespace OPUS.DataAccess
 {
@@ -11,13 +10,12 @@ namespace OPUS.DataAccess
 	/// Each method builds one CREATE PROCEDURE script into an SP. The OpusDB attribute and the SP
 	/// constructor repeat the same name and version arguments, so change both together.
 	/// </summary>
-	internal class OpusSP
+	internal partial class OpusSP
 	{
 		/// <summary>
 		/// Shared by every method, so each method must reset it to "" before appending or it would
 		/// inherit the previous script.
 		/// </summary>
-		private string _commandLine;
 
 		#region "Booking"
 				

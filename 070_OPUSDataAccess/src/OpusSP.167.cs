@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
 		//==================================================================
 		// PreblockModel
 
-		[OpusDB("UpdatelnkPreblockModelItemCodeGroup", (short)2660, OpusAppVer.Opus60, (short)0, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("UpdatelnkPreblockModelItemCodeGroup", (short)2660, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP UpdatelnkPreblockModelItemCodeGroup()
 		{
 			// The leading space before CREATE is part of the stored script text. The second
@@ -36,7 +36,7 @@ _commandLine += "\tUPDATE lnkPreblockModelItemCodeGroup SET AllowItem = @AllowIt
 			return sp;
 		}
 
-		[OpusDB("UpdatelnkPreblockModelBookingCategory", (short)2666, OpusAppVer.Opus60, (short)1283, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("UpdatelnkPreblockModelBookingCategory", (short)2666, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP UpdatelnkPreblockModelBookingCategory()
 		{
 			SP sp = new SP("UpdatelnkPreblockModelBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
@@ -57,7 +57,7 @@ _commandLine += "\tUPDATE lnkPreblockModelBookingCategory SET AllowItem = @Allow
 			return sp;
 		}
 
-		[OpusDB("DeletelnkPreblockModelItemCodeGroup", (short)2661, OpusAppVer.Opus60, (short)0, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("DeletelnkPreblockModelItemCodeGroup", (short)2661, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP DeletelnkPreblockModelItemCodeGroup()
 		{
 			SP sp = new SP("DeletelnkPreblockModelItemCodeGroup", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus71, (short)1872);
@@ -75,7 +75,7 @@ _commandLine += "\tDELETE lnkPreblockModelItemCodeGroup WHERE PreblockModel_ID =
 			return sp;
 		}
 
-		[OpusDB("DeletelnkPreblockModelBookingCategory", (short)2667, OpusAppVer.Opus60, (short)1283, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("DeletelnkPreblockModelBookingCategory", (short)2667, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP DeletelnkPreblockModelBookingCategory()
 		{
 			SP sp = new SP("DeletelnkPreblockModelBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
@@ -95,7 +95,7 @@ _commandLine += "\tDELETE lnkPreblockModelBookingCategory WHERE PreblockModel_ID
 
 		// Preblock
 
-		[OpusDB("InsertlnkPreblockItemCodeGroup", (short)2662, OpusAppVer.Opus60, (short)0, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("InsertlnkPreblockItemCodeGroup", (short)2662, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP InsertlnkPreblockItemCodeGroup()
 		{
 			SP sp = new SP("InsertlnkPreblockItemCodeGroup", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus71, (short)1872);
@@ -117,7 +117,7 @@ _commandLine += "\tVALUES(@Preblock_ID, @ItemCodeGroup_ID, @AllowItem)\n";
 			return sp;
 		}
 
-		[OpusDB("InsertlnkPreblockBookingCategory", (short)2668, OpusAppVer.Opus60, (short)1283, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("InsertlnkPreblockBookingCategory", (short)2668, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP InsertlnkPreblockBookingCategory()
 		{
 			SP sp = new SP("InsertlnkPreblockBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
@@ -137,7 +137,7 @@ _commandLine += "\tVALUES(@Preblock_ID, @BookingCategory_GUID, @AllowItem)\n";
 			return sp;
 		}
 
-		[OpusDB("UpdatelnkPreblockItemCodeGroup", (short)2663, OpusAppVer.Opus60, (short)0, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("UpdatelnkPreblockItemCodeGroup", (short)2663, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP UpdatelnkPreblockItemCodeGroup()
 		{
 			SP sp = new SP("UpdatelnkPreblockItemCodeGroup", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus71, (short)1872);
@@ -156,7 +156,7 @@ _commandLine += "\tUPDATE lnkPreblockItemCodeGroup SET AllowItem = @AllowItem WH
 			return sp;
 		}
 
-		[OpusDB("UpdatelnkPreblockBookingCategory", (short)2669, OpusAppVer.Opus60, (short)1283, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("UpdatelnkPreblockBookingCategory", (short)2669, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP UpdatelnkPreblockBookingCategory()
 		{
 			SP sp = new SP("UpdatelnkPreblockBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
@@ -175,7 +175,7 @@ _commandLine += "\tUPDATE lnkPreblockBookingCategory SET AllowItem = @AllowItem 
 			return sp;
 		}
 
-		[OpusDB("DeletelnkPreblockItemCodeGroup", (short)2664, OpusAppVer.Opus60, (short)0, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("DeletelnkPreblockItemCodeGroup", (short)2664, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP DeletelnkPreblockItemCodeGroup()
 		{
 			SP sp = new SP("DeletelnkPreblockItemCodeGroup", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus71, (short)1872);
@@ -193,7 +193,7 @@ _commandLine += "\tDELETE lnkPreblockItemCodeGroup WHERE Preblock_ID = @Preblock
 			return sp;
 		}
 
-		[OpusDB("DeletelnkPreblockBookingCategory", (short)2670, OpusAppVer.Opus60, (short)1283, OpusBuild.Release, OpusAppVer.Opus71, (short)1872)]
+		[OpusDB("DeletelnkPreblockBookingCategory", (short)2670, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1872)]
 		public SP DeletelnkPreblockBookingCategory()
 		{
 			SP sp = new SP("DeletelnkPreblockBookingCategory", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)1872);
@@ -358,7 +358,7 @@ _commandLine += "RETURN\n";
 			return sp;
 		}
 
-		[OpusDB("SelectPayTerminals", (short)5900, OpusAppVer.Opus60, (short)0, OpusBuild.Release)]
+		[OpusDB("SelectPayTerminals", (short)5900, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
 		public SP SelectPayTerminals()
 		{
 			SP sp = new SP("SelectPayTerminals", OpusAppVer.Opus60, (short)0, "");
@@ -383,7 +383,7 @@ _commandLine += "RETURN \n";
 			return sp;
 		}
 
-		[OpusDB("SelectPayTerminalByID", (short)5901, OpusAppVer.Opus60, (short)0, OpusBuild.Release)]
+		[OpusDB("SelectPayTerminalByID", (short)5901, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
 		public SP SelectPayTerminalByID()
 		{
 			SP sp = new SP("SelectPayTerminalByID", OpusAppVer.Opus60, (short)0, "");
@@ -409,7 +409,7 @@ _commandLine += "RETURN \n";
 			return sp;
 		}
 
-		[OpusDB("SelectPayTerminalPhysicalList", (short)5902, OpusAppVer.Opus60, (short)0, OpusBuild.Release)]
+		[OpusDB("SelectPayTerminalPhysicalList", (short)5902, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
 		public SP SelectPayTerminalPhysicalList()
 		{
 			SP sp = new SP("SelectPayTerminalPhysicalList", OpusAppVer.Opus60, (short)0, "");
@@ -431,7 +431,7 @@ _commandLine += "RETURN\n";
 			return sp;
 		}
 
-		[OpusDB("DeletePayTerminalPhysical", (short)5903, OpusAppVer.Opus60, (short)0, OpusBuild.Release)]
+		[OpusDB("DeletePayTerminalPhysical", (short)5903, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
 		public SP DeletePayTerminalPhysical()
 		{
 			SP sp = new SP("DeletePayTerminalPhysical", OpusAppVer.Opus60, (short)0, "");
@@ -449,7 +449,7 @@ _commandLine += "DELETE FROM PayTerminalPhysical WHERE (PTPhysicalID = @PTPhysic
 			return sp;
 		}
 
-		[OpusDB("InsertPayTerminalPhysical", (short)5904, OpusAppVer.Opus71, (short)2963, OpusBuild.Release)]
+		[OpusDB("InsertPayTerminalPhysical", (short)5904, OpusAppVer.Opus71, (short)2963, OPUS.Main.OpusBuild.General)]
 		public SP InsertPayTerminalPhysical()
 		{
 			SP sp = new SP("InsertPayTerminalPhysical", OpusAppVer.Opus71, (short)2963, "");
@@ -487,7 +487,7 @@ _commandLine += "SELECT * FROM PayTerminalPhysical WHERE PTPhysicalID = @@IDENTI
 			return sp;
 		}
 
-		[OpusDB("UpdatePayTerminalPhysical", (short)5905, OpusAppVer.Opus71, (short)2963, OpusBuild.Release)]
+		[OpusDB("UpdatePayTerminalPhysical", (short)5905, OpusAppVer.Opus71, (short)2963, OPUS.Main.OpusBuild.General)]
 		public SP UpdatePayTerminalPhysical()
 		{
 			SP sp = new SP("UpdatePayTerminalPhysical", OpusAppVer.Opus71, (short)2963, "");
@@ -529,7 +529,7 @@ _commandLine += "EXEC SelectPayTerminalPhysicalList\n";
 			return sp;
 		}
 
-		[OpusDB("SelectPayTerminalLogicalByPhysID", (short)5910, OpusAppVer.Opus60, (short)0, OpusBuild.Release)]
+		[OpusDB("SelectPayTerminalLogicalByPhysID", (short)5910, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
 		public SP SelectPayTerminalLogicalByPhysID()
 		{
 			SP sp = new SP("SelectPayTerminalLogicalByPhysID", OpusAppVer.Opus60, (short)0, "");

@@ -3,9 +3,9 @@ using System.Text;
 
 namespace OPUS.DataAccess
 {
-	internal class OpusSP
+	internal partial class OpusSP
 	{
-		[OpusDB("Createpedstatistics", (short)6000, OpusAppVer.Opus71, (short)2611, OPUS.Main.OpusBuild.OPUS)]
+		[OpusDB("Createpedstatistics", (short)6000, OpusAppVer.Opus71, (short)2611, OPUS.Main.OpusBuild.General)]
 		public SP Createpedstatistics()
 		{
 			SP s = new SP("Createpedstatistics", OpusAppVer.Opus71, (short)2611, "");

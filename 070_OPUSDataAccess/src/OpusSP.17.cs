@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// builds 0 to 1096, and the next method starts at 1096, so the ranges chain without gaps.
         /// Changing one bound means changing the matching bound on the neighbouring version.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 0,OpusBuild.HasAllPrevBuilds,OpusAppVer.Opus60, 1096)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 0,OPUS.Main.OpusBuild.General,OpusAppVer.Opus60, 1096)]
 		public SP InsertBusiness1096()
 		{   
              // The build numbers given to SP repeat those in the attribute above. Both must be
@@ -156,7 +156,7 @@ namespace OPUS.DataAccess
         /// parameters and writes them to BusinessActor. Apart from that, the body matches the 1096
         /// version.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 1096, OpusBuild.HasAllPrevBuilds, OpusAppVer.Opus60, 1144)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 1096, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1144)]
         public SP InsertBusiness1144()
         {
             SP setup = new SP("InsertBusiness", OpusAppVer.Opus60, 1096, "", OpusAppVer.Opus60, 1144);
@@ -272,7 +272,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers builds 1144 to 1192 and adds ActiveLicense to BusinessActor.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 1144, OpusBuild.HasAllPrevBuilds, OpusAppVer.Opus60, 1192)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 1144, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1192)]
         public SP InsertBusiness1192()
         {
             SP setup = new SP("InsertBusiness", OpusAppVer.Opus60, 1144, "", OpusAppVer.Opus60, 1192);

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Holds the script that creates the free-slot search procedure.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// The attribute's name and version values are the same ones passed to the SP constructor

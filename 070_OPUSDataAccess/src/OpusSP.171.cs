@@ -14,13 +14,12 @@ namespace OPUS.DataAccess
     /// CommandLine is a complete CREATE PROCEDURE batch, and the OpusDB attribute above it carries
     /// the values that go with that script.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// Only InsertRecallImport uses this field. That method resets it to an empty string before
         /// building, so repeated calls do not pile up text.
         /// </summary>
-        private string _commandLine;
 
 
         /// <summary>
@@ -31,7 +30,7 @@ namespace OPUS.DataAccess
                 6501,
                 OpusAppVer.Opus71,
                 2566,
-                OpusBuild.NotSpecified)]
+                OPUS.Main.OpusBuild.General)]
         public SP SearchFreeWorkPeriodsBELSAVEL()
         {
             // The name passed here must match the procedure name in the CREATE statement, because
@@ -399,7 +398,7 @@ commandLine += "    INSERT INTO @PreblockBookingModels\n" +
                 7020,
                 OpusAppVer.Opus62,
                 1721,
-                OpusBuild.NotSpecified)]
+                OPUS.Main.OpusBuild.General)]
         public SP InsertRecallImport()
         {
             SP sp = new SP("InsertRecallImport", OpusAppVer.Opus60, 0, "");
@@ -451,7 +450,7 @@ commandLine += "    INSERT INTO @PreblockBookingModels\n" +
                 7025,
                 OpusAppVer.Opus71,
                 2598,
-                OpusBuild.NotSpecified)]
+                OPUS.Main.OpusBuild.General)]
         public SP InsertBookingImport()
         {
             SP sp = new SP("InsertBookingImport", OpusAppVer.Opus71, 2598, "");

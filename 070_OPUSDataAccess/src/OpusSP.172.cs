@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create a new SP
         /// </summary>
-        [OpusDB("InsertHome", 8000, OpusAppVer.Opus71, 2080, OpusBuild.Latest)]
+        [OpusDB("InsertHome", 8000, OpusAppVer.Opus71, 2080, OPUS.Main.OpusBuild.General)]
         public SP InsertHome()
         {
             // This builds the CREATE PROCEDURE script for a household customer. The new row gets
@@ -207,7 +207,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create a new SP
         /// </summary>
-        [OpusDB("InsertSection", 8010, OpusAppVer.Opus71, 2080, OpusBuild.Latest)]
+        [OpusDB("InsertSection", 8010, OpusAppVer.Opus71, 2080, OPUS.Main.OpusBuild.General)]
         public SP InsertSection()
         {
             // This builds the CREATE PROCEDURE script for a section under an existing household.
@@ -381,7 +381,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create a new SP
         /// </summary>
-        [OpusDB("UpdateHome", 8020, OpusAppVer.Opus71, 2080, OpusBuild.Latest)]
+        [OpusDB("UpdateHome", 8020, OpusAppVer.Opus71, 2080, OPUS.Main.OpusBuild.General)]
         public SP UpdateHome()
         {
             // This builds the CREATE PROCEDURE script that updates a household and its responsible
@@ -523,7 +523,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create a new SP
         /// </summary>
-        [OpusDB("UpdateSection", 8030, OpusAppVer.Opus71, 2080, OpusBuild.Latest)]
+        [OpusDB("UpdateSection", 8030, OpusAppVer.Opus71, 2080, OPUS.Main.OpusBuild.General)]
         public SP UpdateSection()
         {
             // This builds the CREATE PROCEDURE script that updates a section, can move it to

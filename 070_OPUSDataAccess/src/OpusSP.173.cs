@@ -17,7 +17,7 @@ DataAccess
 /// The procedure name and both version pairs here repeat those passed to SP below. Changing only
 /// one side leaves them out of step.
 /// </summary>
-[OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2446, OpusBuild.All, OpusAppVer.Opus71, 2469)]
+[OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2446, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2469)]
 public SP SearchFreeWorkPeriodsBELSAVEL2469()
 {
 	// Bookings and busy periods go into @SearchBookings with an IDENTITY Uniqueifier. Without it,

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// Opus60 build 1096 up to Opus60 build 1148. The next script begins at 1148, so each range
         /// starts where the previous one ends.
         /// </summary>
-        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1096, OpusBuild.Max, OpusAppVer.Opus60, 1148)]
+        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1096, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1148)]
         public SP GetBusinessWithEcoSettings1148()
             {
             // The constructor repeats the version range from the attribute above. Change both
@@ -72,7 +72,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Serves Opus60 builds 1148 to 1192.
         /// </summary>
-        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1148, OpusBuild.Max, OpusAppVer.Opus60, 1192)]
+        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1148, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1192)]
         public SP GetBusinessWithEcoSettings1192()
             {
             // The range here must match the attribute above.
@@ -124,7 +124,7 @@ namespace OPUS.DataAccess
         /// Added IBANNr 
         /// Added BICCode
         /// </summary>
-        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus62, 1563, OpusBuild.Max, OpusAppVer.Opus71, 1972)]
+        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus62, 1563, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1972)]
         public SP GetBusinessWithEcoSettings1972()
         {
             // Range from Opus62 build 1563 to Opus71 build 1972, matching the attribute.
@@ -173,7 +173,7 @@ namespace OPUS.DataAccess
         /// Version 1972
         /// Added PatDoNotDealWithHygInc
         /// </summary>
-        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus71, 1972, OpusBuild.Max, OpusAppVer.Opus71, 2254)]
+        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus71, 1972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2254)]
         public SP GetBusinessWithEcoSettings2254()
             {
             // Range from Opus71 build 1972 to build 2254, matching the attribute.
@@ -220,7 +220,7 @@ namespace OPUS.DataAccess
         /// UpdateEnterprise starts at build 0, so this is the first script for the procedure and
         /// applies up to Opus60 build 1126.
         /// </summary>
-        [OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1126)]
+        [OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1126)]
         public SP UpdateEnterprise1126()
             {
             SP SP = new SP("UpdateEnterprise", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1126);

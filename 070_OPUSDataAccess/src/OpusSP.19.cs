@@ -8,14 +8,13 @@ namespace OPUS.DataAccess
     /// procedure name and the version/build pairs passed to the SP constructor, so the two must be
     /// changed together.
     /// </summary>
-    internal class OpusSP 
+    internal partial class OpusSP 
     {
         /// <summary>
         /// Shared scratch buffer for the methods that build text by concatenation. Each of those
         /// methods resets it to "" before appending, so text from an earlier call never carries
         /// into the next definition.
         /// </summary>
-        private string _commandLine;
 
         /// <summary>
         /// The pair before the build constant is the starting version and build (Opus60, 0). The

@@ -6,7 +6,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers builds 0 to 1096 of GetBusinessWithEcoSettings.
         /// </summary>
-        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 0,OpusBuild.HasAllPrevBuilds,OpusAppVer.Opus60, 1096)]
+        [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 0,OPUS.Main.OpusBuild.General,OpusAppVer.Opus60, 1096)]
 		public SP GetBusinessWithEcoSettings1096()
 		{   
              SP setup = new SP("GetBusinessWithEcoSettings",OpusAppVer.Opus60, 0 , "",OpusAppVer.Opus60, 1096 );

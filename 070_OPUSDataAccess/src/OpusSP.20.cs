@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Select all data for specific customer.
         /// </summary>
-        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2279, OpusBuild.Official, OpusAppVer.Opus71, 2357)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2279, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2357)]
         public SP SelectCustomer2357()
         {
             // The SP constructor repeats the version range in the attribute above; both must
@@ -96,7 +96,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Select all data for specific customer.
         /// </summary>
-        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2357, OpusBuild.Official, OpusAppVer.Opus71, 2918)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2357, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2918)]
         public SP SelectCustomer2918()
         {
             // This range begins where the previous SelectCustomer range ends, so each build falls
@@ -180,7 +180,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Installs the SelectCustomer version that adds the EHF and buyer reference columns.
         /// </summary>
-        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2918, OpusBuild.Official, OpusAppVer.Opus71, 2920)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2918, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2920)]
         public SP SelectCustomer2920()
         {
             // The range begins where the previous SelectCustomer range ends.
@@ -264,7 +264,7 @@ namespace OPUS.DataAccess
             return sp;
         }        
         
-        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2920, OpusBuild.Official, OpusAppVer.Opus71, 2977)]
+        [OpusDB("SelectCustomer", 2470, OpusAppVer.Opus71, 2920, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2977)]
         public SP SelectCustomer2977()
         {
             // The range begins where the previous SelectCustomer range ends. The script text is
@@ -351,7 +351,7 @@ namespace OPUS.DataAccess
         /// Installs the InsertCustomer procedure, which creates a customer's main data, customer
         /// data, address and phones and then returns the new customer through SelectCustomer.
         /// </summary>
-        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus60, 0, OpusBuild.Official, OpusAppVer.Opus60, 1090)]
+        [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1090)]
         public SP InsertCustomer1090()
         {
             // A start build of 0 makes this the first InsertCustomer script, covering every build
@@ -463,7 +463,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update all customer main data in dbo.MainActor 
         /// </summary>
-        [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus60, 0, OpusBuild.Official, OpusAppVer.Opus60, 1090)]
+        [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1090)]
         public SP UpdateCustomer1090()
         {
             // A start build of 0 makes this the first UpdateCustomer script, covering every build

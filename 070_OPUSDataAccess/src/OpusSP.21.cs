@@ -4,7 +4,7 @@ namespace OPUS.DataAccess
 {
   internal partial class OpusSP
   {
-    [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus60, 0, OpusBuild.Final, OpusAppVer.Opus60, 1060)]
+    [OpusDB("InsertGuardian", 5700, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1060)]
     public SP InsertGuardian1060()
     {
       SP sp = new SP("InsertGuardian", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1060);
@@ -95,7 +95,7 @@ namespace OPUS.DataAccess
       return (sp);
     }
     #region UpdateGuardian
-    [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus60, 0, OpusBuild.Final, OpusAppVer.Opus60, 1060)]
+    [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1060)]
     public SP UpdateGuardian1060()
     {
       SP sp = new SP("UpdateGuardian", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1060);
@@ -243,7 +243,7 @@ namespace OPUS.DataAccess
       return (sp);
     }
     #endregion
-    [OpusDB("SelectPlannerDynamic", 1640, OpusAppVer.Opus60, 0, OpusBuild.Final, OpusAppVer.Opus60, 1122)]
+    [OpusDB("SelectPlannerDynamic", 1640, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1122)]
     public SP SelectPlannerDynamic1122()
     {
       SP sp = new SP("SelectPlannerDynamic", OpusAppVer.Opus60, 0, "");
@@ -281,7 +281,7 @@ namespace OPUS.DataAccess
       sp.CommandLine = _commandLine;
       return (sp);
     }
-    [OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 0, OpusBuild.Final, OpusAppVer.Opus60, 1124)]
+    [OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1124)]
     public SP SelectTodayList1124()
     {
 
@@ -340,7 +340,7 @@ namespace OPUS.DataAccess
       return (sp);
     }
 
-    [OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1124, OpusBuild.Final, OpusAppVer.Opus60, 1194)]
+    [OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1124, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1194)]
     public SP SelectTodayList1194()
     {
       SP sp = new SP("SelectTodayList", OpusAppVer.Opus60, 1124, "", OpusAppVer.Opus60, 1194);
@@ -389,7 +389,7 @@ namespace OPUS.DataAccess
     }
 
 
-    [OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1194, OpusBuild.Final, OpusAppVer.Opus60, 1238)]
+    [OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1194, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1238)]
     public SP SelectTodayList1238()
     {
 

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
 	/// <summary>
 	/// Stored Procedure SelectTodayList (1238-1254)
 	/// </summary>
-		[OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1238, OPUS.Main.OpusBuild.Unknown, OpusAppVer.Opus60, 1254)]
+		[OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1238, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1254)]
 		public SP SelectTodayList1254()
 		{
 			
@@ -104,7 +104,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// Stored Procedure SelectTodayList (1254-1255)
 		/// </summary>
-		[OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1254, OPUS.Main.OpusBuild.Unknown, OpusAppVer.Opus60, 1255)]
+		[OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1254, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1255)]
 		public SP SelectTodayList1255()
 		{
 			// Creates a new stored procedure SelectTodayList
@@ -182,7 +182,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// Stored Procedure SelectTodayList (1255-1268)
 		/// </summary>
-		[OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1255, OPUS.Main.OpusBuild.Unknown, OpusAppVer.Opus60, 1268)]
+		[OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1255, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1268)]
 		public SP SelectTodayList1268()
 		{
 			
@@ -260,7 +260,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// Stored Procedure SelectTodayList (1268-1275)
 		/// </summary>
-		[OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1268, OPUS.Main.OpusBuild.Unknown, OpusAppVer.Opus60, 1275)]
+		[OpusDB("SelectTodayList", 2240, OpusAppVer.Opus60, 1268, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1275)]
 		public SP SelectTodayList1275()
 		{
 			

@@ -4,9 +4,6 @@ using Microsoft.SqlServer.Management.Common;
 
 using Microsoft.SqlServer.Management.Smo;
 
-using OPUS.DataAccessLayer;
-using OPUS.PagesAndControls;
-using OPUS.HelperFunctions;
 using OPUS.Main;
 using System.Data.SqlClient;
 
@@ -19,7 +16,7 @@ namespace OPUS.DataAccess
 	   // *ADDED 2012.01.13 BEGIN*
       [OpusDB("SelectTodayList",
             (short)2240, OpusAppVer.Opus60, 1275,	// Min Build to version 60
-            OpusBuild.Maximum, OpusAppVer.Opus71, 1943)]		// Max Build to 71 build 1943
+            OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1943)]		// Max Build to 71 build 1943
        public SP SelectTodayList1943 ()
         {
             // The version range here repeats the one in the attribute above and must be changed
@@ -151,7 +148,7 @@ namespace OPUS.DataAccess
 		// *ADDED 2014.01.16 BEGIN*
         [OpusDB("SelectTodayList",
 		    (short)2240, OpusAppVer.Opus71, 1943,	// Min Build to version 71 build 1943
-            OpusBuild.Maximum, OpusAppVer.Opus71, 2803)]		// Max Build to 71 build 2803
+            OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2803)]		// Max Build to 71 build 2803
         public SP SelectTodayList2803()
         {
             SP rtn = new SP("SelectTodayList", OpusAppVer.Opus71, 1943, "", OpusAppVer.Opus71, 2803);
@@ -243,7 +240,7 @@ namespace OPUS.DataAccess
 		// *ADDED 2014.01.28 BEGIN*
 		[OpusDB("SelectTodayList",
             (short)2240, OpusAppVer.Opus71, 2803,	// Min Build to version 71 build 2803
-            OpusBuild.Maximum, OpusAppVer.Opus71, 2870)]		// Max Build to 71 build 2870
+            OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2870)]		// Max Build to 71 build 2870
         public SP SelectTodayList2870()
         {
             // This version puts the FROM clause in its own variable, @From. That lets the

@@ -7,11 +7,11 @@ namespace OPUS.DataAccess
     {
         #region SPs
         #region SelectAppointmentEmptyBlockList
-        [OpusDB("SelectAppointmentEmptyBlockList", 2290, OPUS.Main.OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.Highest, OPUS.Main.OpusAppVer.Opus60, 1122)] 
+        [OpusDB("SelectAppointmentEmptyBlockList", 2290, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1122)] 
         public SP SelectAppointmentEmptyBlockList1122()
         {
             SP sp = new SP("SelectAppointmentEmptyBlockList", 
-                                OPUS.Main.OpusAppVer.Opus60,
+                                OpusAppVer.Opus60,
                                 0,
                                 "");
             // The shared field is cleared first so that text from an earlier generated script does

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
     {
         #region Skapa SelectRecallSetupByPatientID
 
-        [OpusDB("SelectRecallSetupByPatientID", 5600, OpusAppVer.Opus60, 0, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1122)]
+        [OpusDB("SelectRecallSetupByPatientID", 5600, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1122)]
         public SP SelectRecallSetupByPatientID1122()
         {
             // Each method's name ends in the last number of its OpusDB attribute; keep the two in
@@ -63,7 +63,7 @@ namespace OPUS.DataAccess
         }
         #endregion
         #region Skapa SelectEmployeeByID
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 0, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1125)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1125)]
         public SP SelectEmployeeByID1125()
         {
             SP mySP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, 0, "");
@@ -94,7 +94,7 @@ namespace OPUS.DataAccess
         }
         #endregion
         #region Skapa SelectMainDataControlFiller
-        [OpusDB("SelectMainDataControlFiller", 560, OpusAppVer.Opus60, 0, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1127)]
+        [OpusDB("SelectMainDataControlFiller", 560, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1127)]
         public SP SelectMainDataControlFiller1127()
         {
             SP mySP = new SP("SelectMainDataControlFiller", OpusAppVer.Opus60, 0, "");
@@ -179,7 +179,7 @@ namespace OPUS.DataAccess
         }
         #endregion
         #region Skapa SelectJournalDataByPatientID
-        [OpusDB("SelectJournalDataByPatientID", 2231, OpusAppVer.Opus60, 0, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1128)]
+        [OpusDB("SelectJournalDataByPatientID", 2231, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1128)]
         public SP SelectJournalDataByPatientID1128()
         {
             SP mySP = new SP("SelectJournalDataByPatientID", OpusAppVer.Opus60, 1090, "", OpusAppVer.Opus60, 1128);
@@ -203,7 +203,7 @@ namespace OPUS.DataAccess
         }
         #endregion
         #region Skapa SelectNewCustomerNo
-        [OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 0, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1137)]
+        [OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1137)]
         public SP SelectNewCustomerNo1137()
         {
             SP mySP = new SP("SelectNewCustomerNo", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1136);
@@ -295,7 +295,7 @@ namespace OPUS.DataAccess
         }
         #endregion
         #region Skapa InsertPatient
-        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1105, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1137)]
+        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1105, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1137)]
         public SP InsertPatient1137()
         {
             SP mySP = new SP("InsertPatient", OpusAppVer.Opus60, 1105, "", OpusAppVer.Opus60, 1136);

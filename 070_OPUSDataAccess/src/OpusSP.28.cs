@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
 		#region SPInsertPatient
 
 		//Procedure: InsertPatient, Version: 1983, Build: 485
-		[OpusDB("InsertPatient", 485, OpusAppVer.Opus62, 1685, OpusBuild.Current, OpusAppVer.Opus71, 1983)]
+		[OpusDB("InsertPatient", 485, OpusAppVer.Opus62, 1685, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1983)]
 		public SP InsertPatient1983()
 		{
 			// The SP header repeats the version range given in the attribute (from Opus62 build
@@ -156,7 +156,7 @@ namespace OPUS.DataAccess
 		}
 
 		//Procedure: InsertPatient, Version: 2010, Build: 485
-		[OpusDB("InsertPatient", 485, OpusAppVer.Opus71, 1983, OpusBuild.Current, OpusAppVer.Opus71, 2010)]
+		[OpusDB("InsertPatient", 485, OpusAppVer.Opus71, 1983, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2010)]
 		public SP InsertPatient2010()
 		{
 			// This version follows 1983 and differs only in parameter sizes: @Initials goes to 6,
@@ -275,7 +275,7 @@ namespace OPUS.DataAccess
 		}
 
 		//Procedure: InsertPatient, Version: 2531, Build: 485
-		[OpusDB("InsertPatient", 485, OpusAppVer.Opus71, 2010, OpusBuild.Current, OpusAppVer.Opus71, 2531)]
+		[OpusDB("InsertPatient", 485, OpusAppVer.Opus71, 2010, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2531)]
 		public SP InsertPatient2531()
 		{
 			// This version follows 2010 and adds @County_ID, @Home_ID and @Section_ID, which are

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
     /// The name and version range in this attribute repeat the values passed to the SP constructor
     /// below. Keep both in step when this script changes.
     /// </summary>
-    [OpusDB("InsertPatient", 485, OpusAppVer.Opus71, 2531, OPUS.Main.OpusBuild.Latest, OpusAppVer.Opus71, 2918)]
+    [OpusDB("InsertPatient", 485, OpusAppVer.Opus71, 2531, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2918)]
     public SP InsertPatient2918()
     {
       SP sp = new SP("InsertPatient", OpusAppVer.Opus71, 2531, "", OpusAppVer.Opus71, 2918);
@@ -132,7 +132,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("SelectSMSSettingsByBusinessID", 2400, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.Latest, OpusAppVer.Opus60, 1138)] 
+    [OpusDB("SelectSMSSettingsByBusinessID", 2400, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1138)] 
     public SP SelectSMSSettingsByBusinessID1138()
     {
       SP sp = new SP("SelectSMSSettingsByBusinessID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1138);
@@ -158,7 +158,7 @@ namespace OPUS.DataAccess
     }
 
 
-    [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus60, 1090, OPUS.Main.OpusBuild.Latest, OpusAppVer.Opus60, 1137)]
+    [OpusDB("InsertCustomer", 2540, OpusAppVer.Opus60, 1090, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1137)]
     public SP InsertCustomer1137()
     {
       // Unlike InsertPatient, this script has no switch for the customer number.
@@ -257,7 +257,7 @@ namespace OPUS.DataAccess
       return sp;
     }
 
-    [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus60, 1090, OPUS.Main.OpusBuild.Latest, OpusAppVer.Opus60, 1137)]
+    [OpusDB("UpdateCustomer", 2541, OpusAppVer.Opus60, 1090, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1137)]
     public SP UpdateCustomer1137()
     {
       // The SP constructor's range must match the attribute above, as for every definition in this

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// The attribute repeats the procedure name and the same Opus71 2482 and 2515 values that
         /// are passed to the SP constructor.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2482, OPUS.Main.OpusBuild.Max, OpusAppVer.Opus71, 2515)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2482, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2515)]
         public SP SearchFreeWorkPeriodsBELSAVEL2515()
         {
             // The name must match the name in the CREATE PROCEDURE text assigned below.

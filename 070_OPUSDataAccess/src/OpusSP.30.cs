@@ -1,6 +1,5 @@
 using System;
 using OPUS.Main;
-using OPUS.DataAccessAttributes;
 
 namespace OPUS.DataAccess
 {
@@ -15,7 +14,7 @@ namespace OPUS.DataAccess
 		/// application build range it applies to. Two entries with the same name and number differ
 		/// only in that range.
 		/// </summary>
-		[OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 1137, OpusBuild.Max, OpusAppVer.Opus60, 1140)]
+		[OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 1137, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1140)]
 		public SP SelectNewCustomerNo1140()
 		{
 			SP sp=new SP("SelectNewCustomerNo", OpusAppVer.Opus60, 1137, "", OpusAppVer.Opus60, 1140);
@@ -196,7 +195,7 @@ namespace OPUS.DataAccess
 		/// Returns four result sets in a fixed order: Health, HealthProp, HealthField and
 		/// Medicament with UseOfMedicament. Callers read them by position.
 		/// </summary>
-		[OpusDB("SelectHealthFullByPatientID", 540, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1219)]
+		[OpusDB("SelectHealthFullByPatientID", 540, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1219)]
 		public SP SelectHealthFullByPatientID1219()
 		{
 			SP sp=new SP("SelectHealthFullByPatientID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1219);
@@ -235,7 +234,7 @@ namespace OPUS.DataAccess
 		}
 
 
-		[OpusDB("SelectHealthFullByPatientID", 540, OpusAppVer.Opus60, 1219, OpusBuild.Max, OpusAppVer.Opus60, 1221)]
+		[OpusDB("SelectHealthFullByPatientID", 540, OpusAppVer.Opus60, 1219, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1221)]
 		public SP SelectHealthFullByPatientID1221()
 		{
 			SP sp=new SP("SelectHealthFullByPatientID", OpusAppVer.Opus60, 1219, "", OpusAppVer.Opus60, 1221);
@@ -298,7 +297,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("SelectHealthFullByPatientID", 540, OpusAppVer.Opus60, 1221, OpusBuild.Max, OpusAppVer.Opus60, 1239)]
+		[OpusDB("SelectHealthFullByPatientID", 540, OpusAppVer.Opus60, 1221, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1239)]
 		public SP SelectHealthFullByPatientID1239()
 		{
 			SP sp=new SP("SelectHealthFullByPatientID", OpusAppVer.Opus60, 1221, "", OpusAppVer.Opus60, 1239);
@@ -359,7 +358,7 @@ namespace OPUS.DataAccess
 		/// Creates or updates the patient's PatientActor row so that it holds the given NBHealth
 		/// flag.
 		/// </summary>
-		[OpusDB("UpdateNBHealth", 556, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1142)]
+		[OpusDB("UpdateNBHealth", 556, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1142)]
 		public SP UpdateNBHealth1142()
 		{
 			SP sp=new SP("UpdateNBHealth", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1142);
@@ -391,7 +390,7 @@ namespace OPUS.DataAccess
 		
 
 		
-		[OpusDB("UpdateNBHealth", 556, OpusAppVer.Opus60, 1142, OpusBuild.Max, OpusAppVer.Opus60, 1147)]
+		[OpusDB("UpdateNBHealth", 556, OpusAppVer.Opus60, 1142, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1147)]
 		public SP UpdateNBHealth1147()
 		{
 			SP sp=new SP("UpdateNBHealth", OpusAppVer.Opus60, 1142, "", OpusAppVer.Opus60, 1147);
@@ -435,7 +434,7 @@ namespace OPUS.DataAccess
 		}
 
 
-		[OpusDB("InsertHealthField", 210, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1142)]
+		[OpusDB("InsertHealthField", 210, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1142)]
 		public SP InsertHealthField1142()
 		{
 			SP sp=new SP("InsertHealthField", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1142);
@@ -471,7 +470,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-        [OpusDB("InsertHealthField", 210, OpusAppVer.Opus60, 1142, OpusBuild.Max, OpusAppVer.Opus71, 2783)]
+        [OpusDB("InsertHealthField", 210, OpusAppVer.Opus60, 1142, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2783)]
         public SP InsertHealthField2783() {
             SP sp = new SP("InsertHealthField", OpusAppVer.Opus60, 1142, "", OpusAppVer.Opus71, 2783);
 
@@ -519,7 +518,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-		[OpusDB("UpdateHealthField", 720, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus71, 2783)]
+		[OpusDB("UpdateHealthField", 720, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2783)]
 		public SP UpdateHealthField2783()
 		{
 			SP sp=new SP("UpdateHealthField", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2783);
@@ -560,7 +559,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("InsertHealth", 200, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus71, 2007)]
+		[OpusDB("InsertHealth", 200, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2007)]
 		public SP InsertHealth2007()
 		{
 			SP sp=new SP("InsertHealth", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2007);

@@ -7,7 +7,6 @@ using OPUS.Main;
 namespace OPUS.DataAccess {
     partial class OpusSP {
         //this is what we use when storing objects to DB
-        String _commandLine;
         /// <summary>
         /// Each builder returns the full CREATE PROCEDURE text for one version of a stored
         /// procedure, along with the version pair it is tagged with. InsertHealth only has this one

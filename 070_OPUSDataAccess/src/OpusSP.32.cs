@@ -1,5 +1,4 @@
 using System;
-using OPUS.UIComponent;
 using OPUS.BusinessLogic;
 using OPUS.Main;
 
@@ -12,7 +11,7 @@ namespace OPUS.DataAccess
         /// The method name carries the closing build, so each script version of the same procedure
         /// needs its own method.
         /// </summary>
-        [OpusDB("UpdateHealthProp", (short)730, OpusAppVer.Opus71, (short)2426, OpusBuild.Max, OpusAppVer.Opus71, (short)2664)]
+        [OpusDB("UpdateHealthProp", (short)730, OpusAppVer.Opus71, (short)2426, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2664)]
         public SP UpdateHealthProp2664()
         {
             // Per the header, the script is added at build 2426 and superseded at build 2664 of
@@ -75,7 +74,7 @@ namespace OPUS.DataAccess
         /// This is the first script for UpdateUseOfMedicament, starting at build 0 and superseded
         /// at build 1239.
         /// </summary>
-        [OpusDB("UpdateUseOfMedicament", (short)734, OpusAppVer.Opus60, (short)0, OpusBuild.Max, OpusAppVer.Opus60, (short)1239)]
+        [OpusDB("UpdateUseOfMedicament", (short)734, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1239)]
         public SP UpdateUseOfMedicament1239()
         {
             SP sp = new SP("UpdateUseOfMedicament", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1239);
@@ -113,7 +112,7 @@ namespace OPUS.DataAccess
         /// This is the first UpdateBusiness script, valid from build 0 until 1096. The next version
         /// below starts at 1096, so the two ranges meet with no gap.
         /// </summary>
-        [OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus60, (short)0, OpusBuild.Max, OpusAppVer.Opus60, (short)1096)]
+        [OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1096)]
         public SP UpdateBusiness1096()
         {
             SP sp = new SP("UpdateBusiness", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1096);
@@ -345,7 +344,7 @@ namespace OPUS.DataAccess
         /// This version replaces the 1096 script and is valid from build 1096 until 1144. The only
         /// difference is three new BusinessActor columns.
         /// </summary>
-        [OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus60, (short)1096, OpusBuild.Max, OpusAppVer.Opus60, (short)1144)]
+        [OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus60, (short)1096, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1144)]
         public SP UpdateBusiness1144()
         {
             SP sp = new SP("UpdateBusiness", OpusAppVer.Opus60, (short)1096, "", OpusAppVer.Opus60, (short)1144);

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// BusinessActor, economy settings, address and four phone types for one business, then
         /// returns the refreshed business.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 1144, OpusBuild.SP, OpusAppVer.Opus60, 1192)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 1144, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1192)]
         public SP UpdateBusiness1192()
         {
             SP sP = new SP("UpdateBusiness", OpusAppVer.Opus60, 1144, "", OpusAppVer.Opus60, 1192);
@@ -228,7 +228,7 @@ namespace OPUS.DataAccess
         /// Builds SelectEmployeeToActivate, which returns four result sets in a fixed order:
         /// Employee, Office, Business, Team. Readers index them by that position.
         /// </summary>
-        [OpusDB("SelectEmployeeToActivate", 530, OpusAppVer.Opus60, 0, OpusBuild.SP, OpusAppVer.Opus60, 1145)]
+        [OpusDB("SelectEmployeeToActivate", 530, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1145)]
         public SP SelectEmployeeToActivate1145()
         {
             SP sP = new SP("SelectEmployeeToActivate", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1145);
@@ -282,7 +282,7 @@ namespace OPUS.DataAccess
         /** Opus 7.1 **/
 
         /** Correct the letter counts **/
-        [OpusDB("SelectEmployeeToActivate", 530, OpusAppVer.Opus60, 1145, OpusBuild.SP, OpusAppVer.Opus71, 2400)]
+        [OpusDB("SelectEmployeeToActivate", 530, OpusAppVer.Opus60, 1145, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2400)]
         public SP SelectEmployeeToActivate2400()
         {
             // This later script for the same procedure name keeps the same parameters and the same

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// a new build. Each InsertRecord script starts at the build where the previous one ended
         /// (1586 to 2041, then 2189, 2217 and 2435).
         /// </summary>
-        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus62, 1586, OpusBuild.NA, OpusAppVer.Opus71, 2041)]
+        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus62, 1586, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2041)]
         public SP InsertRecord2041()
         {
             var retVal = new SP("InsertRecord", OpusAppVer.Opus62, 1586, "", OpusAppVer.Opus71, 2041);
@@ -80,7 +80,7 @@ namespace OPUS.DataAccess
         /// This is the same procedure as the 2041 script. The only change is that every money
         /// parameter is declared decimal(18,2).
         /// </summary>
-        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus71, 2041, OpusBuild.NA, OpusAppVer.Opus71, 2189)]
+        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus71, 2041, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2189)]
         public SP InsertRecord2189()
         {
             var retVal = new SP("InsertRecord", OpusAppVer.Opus71, 2041, "", OpusAppVer.Opus71, 2189) {CommandLine = "" };
@@ -133,7 +133,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This script widens Status and adds StudentActor_ID as the last parameter.
         /// </summary>
-        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus71, 2189, OpusBuild.NA, OpusAppVer.Opus71, 2217)]
+        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus71, 2189, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2217)]
         public SP InsertRecord2217()
         {
             var retVal = new SP("InsertRecord", OpusAppVer.Opus71, 2189, "", OpusAppVer.Opus71, 2217) {CommandLine = ""};
@@ -192,7 +192,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This script adds CodeY after CodeX in the parameters, the columns and the values alike.
         /// </summary>
-        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus71, 2217, OpusBuild.NA, OpusAppVer.Opus71, 2435)]
+        [OpusDB("InsertRecord", 2460, OpusAppVer.Opus71, 2217, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2435)]
         public SP InsertRecord2435()
         {
             var retVal = new SP("InsertRecord", OpusAppVer.Opus71, 2217, "", OpusAppVer.Opus71, 2435) {CommandLine = ""};
@@ -248,7 +248,7 @@ namespace OPUS.DataAccess
         /// This is the first UpdateRecord script, starting from build 0. It carries only the
         /// columns that exist before the Swedish fields.
         /// </summary>
-        [OpusDB("UpdateRecord", 2461, OpusAppVer.Opus60, 0, OpusBuild.NA, OpusAppVer.Opus60, 1153)]
+        [OpusDB("UpdateRecord", 2461, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1153)]
         public SP UpdateRecord1153()
         {
             var retVal = new SP("UpdateRecord", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1153);
@@ -303,7 +303,7 @@ namespace OPUS.DataAccess
         /// This script adds the Swedish fields to the update. Columns not named in the SET list,
         /// such as RefTBID, are left as they are on the row.
         /// </summary>
-        [OpusDB("UpdateRecord", 2461, OpusAppVer.Opus60, 1153, OpusBuild.NA, OpusAppVer.Opus71, 2041)]
+        [OpusDB("UpdateRecord", 2461, OpusAppVer.Opus60, 1153, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2041)]
         public SP UpdateRecord2041()
         {
             var retVal = new SP("UpdateRecord", OpusAppVer.Opus60, 1153, "", OpusAppVer.Opus71, 2041);
@@ -363,7 +363,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Returns price rows of Type 1 for one price list from VIEWPrices.
         /// </summary>
-        [OpusDB("SelectPriceListViewByPriceListID", 5450, OpusAppVer.Opus60, 0, OpusBuild.NA, OpusAppVer.Opus60, 1343)]
+        [OpusDB("SelectPriceListViewByPriceListID", 5450, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1343)]
         public SP SelectPriceListViewByPriceListID1343()
         {
             var retVal = new SP("SelectPriceListViewByPriceListID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1343);
@@ -394,7 +394,7 @@ namespace OPUS.DataAccess
         /// This version differs from the 1343 script only by the extra ActivePrice column at the
         /// end of the select list.
         /// </summary>
-        [OpusDB("SelectPriceListViewByPriceListID", 5450, OpusAppVer.Opus60, 1343, OpusBuild.NA, OpusAppVer.Opus60, 1420)]
+        [OpusDB("SelectPriceListViewByPriceListID", 5450, OpusAppVer.Opus60, 1343, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1420)]
         public SP SelectPriceListViewByPriceListID1420()
         {
             var retVal = new SP("SelectPriceListViewByPriceListID", OpusAppVer.Opus60, 1343, "", OpusAppVer.Opus60, 1420);
@@ -422,7 +422,7 @@ namespace OPUS.DataAccess
         /// This builds four result sets in a fixed order. Callers read them by position, so
         /// reordering or removing a statement shifts every later table.
         /// </summary>
-        [OpusDB("SelectTreatmentSchedularPriceList", 2380, OpusAppVer.Opus60, 1153, OpusBuild.NA, OpusAppVer.Opus60, 1154)]
+        [OpusDB("SelectTreatmentSchedularPriceList", 2380, OpusAppVer.Opus60, 1153, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1154)]
         public SP SelectTreatmentSchedularPriceList1154()
         {
             var retVal = new SP("SelectTreatmentSchedularPriceList", OpusAppVer.Opus60, 1153, "", OpusAppVer.Opus60, 1154);

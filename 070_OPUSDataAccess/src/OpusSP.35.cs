@@ -7,14 +7,13 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Contains SP's used for all DBM-databases. 
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
-        private string _commandLine;
 
         /// <summary>
         /// Selects GhostBooking(s) with related information
         /// </summary>
-        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus60, 1158)]
+        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1158)]
         public SP SelectGhostBookingDynamic1158()
         {
             // The SP arguments match the OpusDB attribute on this method; keep the two in step
@@ -135,7 +134,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Selects GhostBooking(s) with related information
         /// </summary>
-        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1288, OpusBuild.All, OpusAppVer.Opus62, 1708)]
+        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1288, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1708)]
         public SP SelectGhostBookingDynamic1708()
         {
             SP thisSP = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus60, 1288, "",

@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
     {
 		#region procedures
 		#region SP9999
-		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus62, 1708, OpusBuild.Latest, OpusAppVer.Opus70, 1766)]
+		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus62, 1708, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1766)]
 		public SP SelectGhostBookingDynamic1766()
 		{
 			// The version and build values in this call mirror those in the OpusDB attribute

@@ -3,17 +3,15 @@ using Microsoft.SqlServer.Management.Smo;
 using Microsoft.SqlServer.Management.Common;
 using System.Data.SqlClient;
 using OPUS.Main;
-using OPUS.Main.Version;
 using OPUS.BusinessLogic;
 
 namespace OPUS.DataAccess
 {
-    internal class OpusSP
+    internal partial class OpusSP
     {
-        private string _commandLine;
 		//################################################################################
 	/// <Version 70.1766.32767, 70.1851.0>
-	[OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus70, (short)1766, OpusBuild.Rnd, OpusAppVer.Opus70, (short)1851)]
+	[OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus70, (short)1766, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, (short)1851)]
 	public SP SelectGhostBookingDynamic1851()
 	{
 		SP stpSP = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus70, (short)1766, "", OpusAppVer.Opus70, (short)1851);

@@ -14,7 +14,7 @@ namespace OPUS.DataAccess
     /// Holds the versioned stored procedure definitions. Each method returns an SP object whose
     /// CommandLine is the script to run.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         #region SP: SearchFreeWorkPeriodsBELSAVEL
 
@@ -22,7 +22,7 @@ namespace OPUS.DataAccess
         /// The attribute and the SP constructor below carry the same name and version pair. Keep
         /// them matching when this script is revised.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2515, OpusBuild.All, OpusAppVer.Opus71, 2553)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2515, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2553)]
         public SP SearchFreeWorkPeriodsBELSAVEL2553()
         {
             SP sp = new SP("SearchFreeWorkPeriodsBELSAVEL",

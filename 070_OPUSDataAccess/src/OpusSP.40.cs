@@ -11,12 +11,12 @@ namespace OPUS.DataAccess
     {
         #region  Stored procedures
 
-        [OPUS.DataAccess.OpusDB("SelectGhostBookingDynamic", 2630, OPUS.Main.OpusAppVer.Opus71, 2745, OPUS.Main.OpusBuild.Released, OPUS.Main.OpusAppVer.Opus71, 2751)]
+        [OPUS.DataAccess.OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus71, 2745, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2751)]
         public SP SelectGhostBookingDynamic2751()
         {
             // Returns an SP whose CommandLine holds the full CREATE PROCEDURE text. The SP carries
             // the name and version numbers passed here.
-            SP obj = new SP("SelectGhostBookingDynamic", OPUS.Main.OpusAppVer.Opus71, 2745, "", OPUS.Main.OpusAppVer.Opus71, 2751);
+            SP obj = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus71, 2745, "", OpusAppVer.Opus71, 2751);
 
             /* 
              * Ghost bookings dynamic func.

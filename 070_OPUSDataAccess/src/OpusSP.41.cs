@@ -6,11 +6,10 @@ using OPUS.Main;
 namespace OPUS.DataAccess
 
 {
-    internal class OpusSP
+    internal partial class OpusSP
     {
-        private string _commandLine;
 
-        [OPUS.DataAccess.OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus71, (short)2751, OpusBuild.ReleaseBuild, OpusAppVer.Opus71, (short)2917)]
+        [OPUS.DataAccess.OpusDB("SelectGhostBookingDynamic", (short)2630, OpusAppVer.Opus71, (short)2751, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2917)]
         public SP SelectGhostBookingDynamic2917()
         {
             SP sp = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus71, (short)2751, "", OpusAppVer.Opus71, (short)2917);

@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
 		' 
 		'  Date:		2004-04-08 
 		' ------------------------------------------------------ */
-		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus71, 2917, OPUS.Main.OpusBuild.Max, OpusAppVer.Opus71, 2921)]
+		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus71, 2917, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2921)]
 		public SP SelectGhostBookingDynamic2921()
 		{
 			SP sp = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus71, 2917, "", OpusAppVer.Opus71, 2921);

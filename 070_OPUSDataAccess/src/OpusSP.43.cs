@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// Registers this method as the source of the waiting-list procedure. The name and version
         /// arguments repeat the ones passed to the SP constructor below, so change them together.
         /// </summary>
-        [OpusDB("SelectGhostBookingDynamicWithinDates", 2631, OpusAppVer.Opus71, 2921, OpusBuild.NotSet, OpusAppVer.Opus71, 2941)]
+        [OpusDB("SelectGhostBookingDynamicWithinDates", 2631, OpusAppVer.Opus71, 2921, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2941)]
         public SP SelectGhostBookingDynamicWithinDates2941()
         {
             // The SP carries the same procedure name and version pair as the attribute. Only its
@@ -268,7 +268,7 @@ namespace OPUS.DataAccess
         /// Registers the booking list procedure. The name and version arguments repeat the ones
         /// given to the SP constructor below.
         /// </summary>
-        [OpusDB("SelectBookingDynamic", 1800, OpusAppVer.Opus60, 1146, OpusBuild.NotSet, OpusAppVer.Opus60, 1159)]
+        [OpusDB("SelectBookingDynamic", 1800, OpusAppVer.Opus60, 1146, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1159)]
         public SP SelectBookingDynamic1159()
         {
             SP temp = new SP("SelectBookingDynamic", OpusAppVer.Opus60, 1146, "", OpusAppVer.Opus60, 1159);

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// constructor below all carry the same value, so they have to be changed together when
         /// this text is superseded.
         /// </summary>
-        [OpusDB("SelectBookingDynamicByID", 1780, OpusAppVer.Opus60, 1146, OpusBuild.AllBuilds, OpusAppVer.Opus60, 1159)]
+        [OpusDB("SelectBookingDynamicByID", 1780, OpusAppVer.Opus60, 1146, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1159)]
         public SP SelectBookingDynamicByID1159()
         {
             SP _SP = new SP("SelectBookingDynamicByID",
@@ -133,7 +133,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("SelectMainDataControlFiller", 560, OpusAppVer.Opus60, 1144, OpusBuild.AllBuilds, OpusAppVer.Opus60, 1159)]
+        [OpusDB("SelectMainDataControlFiller", 560, OpusAppVer.Opus60, 1144, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1159)]
         public SP SelectMainDataControlFiller1159()
         {
             SP _SP = new SP("SelectMainDataControlFiller",
@@ -227,7 +227,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB("SelectPlannerDynamic", 1640, OpusAppVer.Opus60, 1122, OpusBuild.AllBuilds, OpusAppVer.Opus60, 1159)]
+        [OpusDB("SelectPlannerDynamic", 1640, OpusAppVer.Opus60, 1122, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1159)]
         public SP SelectPlannerDynamic1159()
         {
             SP _SP = new SP("SelectPlannerDynamic",
@@ -272,7 +272,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB("SelectEmptyWorkingHour", 2296, OpusAppVer.Opus60, 0, OpusBuild.AllBuilds, OpusAppVer.Opus60, 1162)]
+        [OpusDB("SelectEmptyWorkingHour", 2296, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1162)]
         public SP SelectEmptyWorkingHour1162()
         {
             SP _SP = new SP("SelectEmptyWorkingHour",
@@ -413,7 +413,7 @@ namespace OPUS.DataAccess
 
 
 
-        [OpusDB("SelectNoOfBookings", 2300, OpusAppVer.Opus60, 0, OpusBuild.AllBuilds, OpusAppVer.Opus60, 1168)]
+        [OpusDB("SelectNoOfBookings", 2300, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1168)]
         public SP SelectNoOfBookings1168()
         {
             SP _SP = new SP("SelectNoOfBookings",

@@ -5,15 +5,14 @@ namespace OPUS.DataAccess {
 	/// Holds one method per version of the SelectMainDataControlFiller script. Each method builds
 	/// the complete CREATE PROCEDURE text and returns it in an SP tagged with the builds it covers.
 	/// </summary>
-	internal class OpusSP {
+	internal partial class OpusSP {
 
 		/// <summary>
 		/// This field is shared by every method, so each method clears it first. Otherwise one
 		/// script would be appended to the previous one.
 		/// </summary>
-		string _commandLine ;
 
-		[OpusDB ( "SelectMainDataControlFiller" , 560 , OpusAppVer.Opus60 , 1159 , OPUS.Main.OpusBuild.Max , OpusAppVer.Opus60 , 1169 ) ]
+		[OpusDB ( "SelectMainDataControlFiller" , 560 , OpusAppVer.Opus60 , 1159 , OPUS.Main.OpusBuild.General , OpusAppVer.Opus60 , 1169 ) ]
 		public SP SelectMainDataControlFiller1169() {
 			SP sp = new SP ( "SelectMainDataControlFiller" , OpusAppVer.Opus60 , 1159 , "" , OpusAppVer.Opus60 , 1169 ) ;
 			_commandLine = "" ;
@@ -110,7 +109,7 @@ namespace OPUS.DataAccess {
 			sp.CommandLine = _commandLine ;
 			return sp ;
 		}
-		[OpusDB ( "SelectMainDataControlFiller" , 560 , OpusAppVer.Opus60 , 1169 , OPUS.Main.OpusBuild.Max , OpusAppVer.Opus60 , 1242 ) ]
+		[OpusDB ( "SelectMainDataControlFiller" , 560 , OpusAppVer.Opus60 , 1169 , OPUS.Main.OpusBuild.General , OpusAppVer.Opus60 , 1242 ) ]
 		public SP SelectMainDataControlFiller1242() {
 			SP sp = new SP ( "SelectMainDataControlFiller" , OpusAppVer.Opus60 , 1169 , "" , OpusAppVer.Opus60 , 1242 ) ;
 			_commandLine = "" ;
@@ -195,7 +194,7 @@ namespace OPUS.DataAccess {
 		/// previous one ends (1159 to 1169, 1169 to 1242, 1242 to 1786). A new version should start
 		/// at 1786 so the ranges don't overlap or leave a gap.
 		/// </summary>
-		[OpusDB ( "SelectMainDataControlFiller" , 560 , OpusAppVer.Opus60 , 1242 , OPUS.Main.OpusBuild.Max , OpusAppVer.Opus60 , 1786 ) ]
+		[OpusDB ( "SelectMainDataControlFiller" , 560 , OpusAppVer.Opus60 , 1242 , OPUS.Main.OpusBuild.General , OpusAppVer.Opus60 , 1786 ) ]
 		public SP SelectMainDataControlFiller1786() {
 			SP sp = new SP ( "SelectMainDataControlFiller" , OpusAppVer.Opus60 , 1242 , "" , OpusAppVer.Opus60 , 1786 ) ;
 			_commandLine = "" ;

@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
             "SelectMainDataControlFiller",
             560,
             OpusAppVer.Opus70, 1786,
-            OpusBuild.All,
+            OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus70, 1788)]
         public SP SelectMainDataControlFiller1788()
         {
@@ -150,7 +150,7 @@ namespace OPUS.DataAccess
             "SelectMainDataControlFiller",
             560,
             OpusAppVer.Opus70, 1788,
-            OpusBuild.All,
+            OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus71, 2004)]
         public SP SelectMainDataControlFiller2004()
         {
@@ -252,7 +252,7 @@ namespace OPUS.DataAccess
             "SelectMainDataControlFiller",
             560,
             OpusAppVer.Opus71, 2004,
-            OpusBuild.All,
+            OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus71, 2219)]
         public SP SelectMainDataControlFiller2219()
         {

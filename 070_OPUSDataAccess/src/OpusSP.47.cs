@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// Attribute and constructor carry the same name and version range, from 7.1 build 2219 up
         /// to 2400. Keep the two in step.
         /// </summary>
-        [OpusDB("SelectMainDataControlFiller", 560, OpusAppVer.Opus71, 2219, OpusBuild.NotSet, OpusAppVer.Opus71, 2400)]
+        [OpusDB("SelectMainDataControlFiller", 560, OpusAppVer.Opus71, 2219, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2400)]
         public SP SelectMainDataControlFiller2400()
         {
             // Each method returns the script of one procedure for one version range, built in the
@@ -107,7 +107,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertPriceListView", 1680, OpusAppVer.Opus60, 0, OpusBuild.NotSet, OpusAppVer.Opus60, 1342)]
+        [OpusDB("InsertPriceListView", 1680, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1342)]
         public SP InsertPriceListView1342()
         {
             SP sp = new SP("InsertPriceListView", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1342);
@@ -156,7 +156,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdatePriceListView", 1740, OpusAppVer.Opus60, 0, OpusBuild.NotSet, OpusAppVer.Opus60, 1342)]
+        [OpusDB("UpdatePriceListView", 1740, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1342)]
         public SP UpdatePriceListView1342()
         {
             SP sp = new SP("UpdatePriceListView", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1342);
@@ -226,7 +226,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdatePriceListView", 1740, OpusAppVer.Opus60, 1342, OpusBuild.NotSet, OpusAppVer.Opus60, 1353)]
+        [OpusDB("UpdatePriceListView", 1740, OpusAppVer.Opus60, 1342, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1353)]
         public SP UpdatePriceListView1353()
         {
             SP sp = new SP("UpdatePriceListView", OpusAppVer.Opus60, 1342, "", OpusAppVer.Opus60, 1353);
@@ -296,7 +296,7 @@ namespace OPUS.DataAccess
         /// The version range 6.0 build 0 to 1175 must not overlap another script of the same
         /// procedure.
         /// </summary>
-        [OpusDB("SelectBookingList", 1790, OpusAppVer.Opus60, 0, OpusBuild.NotSet, OpusAppVer.Opus60, 1175)]
+        [OpusDB("SelectBookingList", 1790, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1175)]
         public SP SelectBookingList1175()
         {
             SP sp = new SP("SelectBookingList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1175);
@@ -396,7 +396,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectBookingModelList", 1960, OpusAppVer.Opus60, 0, OpusBuild.NotSet, OpusAppVer.Opus71, 2052)]
+        [OpusDB("SelectBookingModelList", 1960, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2052)]
         public SP SelectBookingModelList2052()
         {
             SP sp = new SP("SelectBookingModelList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2052);
@@ -423,7 +423,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// From build 2052 on, booking models are returned ordered by Priority.
         /// </summary>
-        [OpusDB("SelectBookingModelList", 1960, OpusAppVer.Opus71, 2052, OpusBuild.NotSet, OpusAppVer.Opus71, 2079)]
+        [OpusDB("SelectBookingModelList", 1960, OpusAppVer.Opus71, 2052, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2079)]
         public SP SelectBookingModelList2079()
         {
             SP sp = new SP("SelectBookingModelList", OpusAppVer.Opus71, 2052, "", OpusAppVer.Opus71, 2079);
@@ -453,7 +453,7 @@ namespace OPUS.DataAccess
         /// remain, with NULLs. Unqualified object names resolve case-insensitively under the usual
         /// collation.
         /// </summary>
-        [OpusDB("SelectBookingModelList", 1960, OpusAppVer.Opus71, 2079, OpusBuild.NotSet, OpusAppVer.Opus71, 2120)]
+        [OpusDB("SelectBookingModelList", 1960, OpusAppVer.Opus71, 2079, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2120)]
         public SP SelectBookingModelList2120()
         {
             SP sp = new SP("SelectBookingModelList", OpusAppVer.Opus71, 2079, "", OpusAppVer.Opus71, 2120);
@@ -486,7 +486,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdatePeriod", 1850, OpusAppVer.Opus60, 0, OpusBuild.NotSet, OpusAppVer.Opus60, 1177)]
+        [OpusDB("UpdatePeriod", 1850, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1177)]
         public SP UpdatePeriod1177()
         {
             SP sp = new SP("UpdatePeriod", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1177);
@@ -517,7 +517,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB("DeletePeriod", 1860, OpusAppVer.Opus60, 0, OpusBuild.NotSet, OpusAppVer.Opus60, 1177)]
+        [OpusDB("DeletePeriod", 1860, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1177)]
         public SP DeletePeriod1177()
         {
             SP sp = new SP("DeletePeriod", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1177);

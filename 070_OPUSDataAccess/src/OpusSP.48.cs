@@ -16,7 +16,7 @@ namespace OPUS.DataAccess
 		/// The SP constructor repeats the version numbers in the attribute (Opus60, 0, Opus60,
 		/// 1183). Keep both in step when this script is re-versioned.
 		/// </summary>
-		[OpusDB("InsertBooking", 1810, OpusAppVer.Opus60, 0, OpusBuild.Higher, OpusAppVer.Opus60, 1183)]
+		[OpusDB("InsertBooking", 1810, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1183)]
 		public SP InsertBooking1183()
 		{ 
 			SP sp = new SP("InsertBooking", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1183);
@@ -101,7 +101,7 @@ namespace OPUS.DataAccess
 		/// The from/to version values in this attribute match the SP constructor below (Opus60 1158
 		/// to Opus60 1183).
 		/// </summary>
-		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1158, OpusBuild.Higher, OpusAppVer.Opus60, 1183)]
+		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1158, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1183)]
 		public SP SelectGhostBookingDynamic1183()
 		{ 
 			SP sp = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus60, 1158, "", OpusAppVer.Opus60, 1183);
@@ -223,7 +223,7 @@ namespace OPUS.DataAccess
 		/// This script always returns three result sets (ghost booking, periods, treatments), with
 		/// no flags.
 		/// </summary>
-		[OpusDB("SelectGhostBookingByID", 2635, OpusAppVer.Opus60, 0, OpusBuild.Higher, OpusAppVer.Opus60, 1183)]
+		[OpusDB("SelectGhostBookingByID", 2635, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1183)]
 		public SP SelectGhostBookingByID1183()
 		{ 
 			SP sp = new SP("SelectGhostBookingByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1183);
@@ -278,7 +278,7 @@ namespace OPUS.DataAccess
 		/// This version of SelectNoOfBookings covers Opus60 from 1168 to 1183. The parameterless
 		/// method below takes over from 1183.
 		/// </summary>
-		[OpusDB("SelectNoOfBookings", 2300, OpusAppVer.Opus60, 1168, OpusBuild.Higher, OpusAppVer.Opus60, 1183)]
+		[OpusDB("SelectNoOfBookings", 2300, OpusAppVer.Opus60, 1168, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1183)]
 		public SP SelectNoOfBookings1183()
 		{ 
 			SP sp = new SP("SelectNoOfBookings", OpusAppVer.Opus60, 1168, "", OpusAppVer.Opus60, 1183);
@@ -387,7 +387,7 @@ namespace OPUS.DataAccess
 		/// This version applies from Opus60 1183 up to Opus71 2097, continuing the range of
 		/// SelectNoOfBookings1183.
 		/// </summary>
-		[OpusDB("SelectNoOfBookings", 2300, OpusAppVer.Opus60, 1183, OpusBuild.Higher, OpusAppVer.Opus71, 2097)]
+		[OpusDB("SelectNoOfBookings", 2300, OpusAppVer.Opus60, 1183, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2097)]
 		public SP SelectNoOfBookings()
 		{ 
 			SP sp = new SP("SelectNoOfBookings", OpusAppVer.Opus60, 1183, "", OpusAppVer.Opus71, 2097);

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
 {
     internal partial class OpusSP
     {
-        [OpusDB("SelectAppointmentEmptyBlockList2", 2291, OpusAppVer.Opus60, 1180, OpusBuild.NoBuild, OpusAppVer.Opus71, 2097)]
+        [OpusDB("SelectAppointmentEmptyBlockList2", 2291, OpusAppVer.Opus60, 1180, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2097)]
         public SP SelectAppointmentEmptyBlockList2()
         {
             SP sp = new SP("SelectAppointmentEmptyBlockList2", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, 2097);
@@ -116,7 +116,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectEmptyBlock", 2298, OpusAppVer.Opus60, 1331, OpusBuild.NoBuild, OpusAppVer.Opus71, 2097)]
+        [OpusDB("SelectEmptyBlock", 2298, OpusAppVer.Opus60, 1331, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2097)]
         public SP SelectEmptyBlock()
         {
             SP sp = new SP("SelectEmptyBlock", OpusAppVer.Opus60, 1331, "", OpusAppVer.Opus71, 2097);
@@ -197,7 +197,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectBookingDynamic", 1800, OpusAppVer.Opus60, 1159, OpusBuild.NoBuild, OpusAppVer.Opus60, 1183)]
+        [OpusDB("SelectBookingDynamic", 1800, OpusAppVer.Opus60, 1159, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1183)]
         public SP SelectBookingDynamic1183()
         {
             SP sp = new SP("SelectBookingDynamic", OpusAppVer.Opus60, 1159, "", OpusAppVer.Opus60, 1183);
@@ -357,7 +357,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertBookingHistory", 2645, OpusAppVer.Opus60, 0, OpusBuild.NoBuild, OpusAppVer.Opus60, 1183)]
+        [OpusDB("InsertBookingHistory", 2645, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1183)]
         public SP InsertBookingHistory1183()
         {
             SP sp = new SP("InsertBookingHistory", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1183);
@@ -392,7 +392,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertBookingHistory", 2645, OpusAppVer.Opus71, 1183, OpusBuild.NoBuild, OpusAppVer.Opus71, 2453)]
+        [OpusDB("InsertBookingHistory", 2645, OpusAppVer.Opus71, 1183, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2453)]
         public SP InsertBookingHistory2453()
         {
             SP sp = new SP("InsertBookingHistory", OpusAppVer.Opus71, 1183, "", OpusAppVer.Opus71, 2453);
@@ -446,7 +446,7 @@ namespace OPUS.DataAccess
         /// Returns five result sets in a fixed order: Material, Liner, Bonding, Etch, then
         /// treatment codes with their FullName.
         /// </summary>
-        [OpusDB("SelectMaterialBondingColor", 2161, OpusAppVer.Opus60, 0, OpusBuild.NoBuild, OpusAppVer.Opus60, 1184)]
+        [OpusDB("SelectMaterialBondingColor", 2161, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1184)]
         public SP SelectMaterialBondingColor1184()
         {
             SP sp = new SP("SelectMaterialBondingColor", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1184);

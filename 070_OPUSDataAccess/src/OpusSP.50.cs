@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
 		/// them together. Only the last argument differs in type here: a plain Int16 in both
 		/// places.
 		/// </summary>
-		[OpusDB("InsertMaterials", (Int16)2163, OpusAppVer.Opus60, (Int16) 0, OpusBuild.NoBuildLimit , OpusAppVer.Opus60, (Int16)1184)]
+		[OpusDB("InsertMaterials", (Int16)2163, OpusAppVer.Opus60, (Int16) 0, OPUS.Main.OpusBuild.General , OpusAppVer.Opus60, (Int16)1184)]
 		public SP InsertMaterials1184()
 		{
 			SP SPrec = new SP("InsertMaterials", OpusAppVer.Opus60, (Int16) 0, "" ,  OpusAppVer.Opus60 , (Int16) 1184);

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
     /// Sweden they chain 1189 to 1198, 1198 to 1284, 1284 to 1330 and 1330 to 1332, so each range
     /// starts where the previous one ends.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         #region Private fields
 
@@ -22,7 +22,6 @@ namespace OPUS.DataAccess
         /// therefore mix their text. The script is copied into SP.CommandLine before the method
         /// returns, so the field's value does not matter after that.
         /// </summary>
-        private string _commandLine;
 
         #endregion //Private fields
 

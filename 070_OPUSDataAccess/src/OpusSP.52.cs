@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
         /// 1284 to 1330 for the FinlandR1 build. Change both together. The 1330 to 1332 method
         /// continues this chain, so the "to" value here must equal the "from" value there.
         /// </summary>
-        [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1284, OpusBuild.FinlandR1, 
+        [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1284, OPUS.Main.OpusBuild.Finland, 
             OpusAppVer.Opus60, (short)1330)]
         public SP SelectRecordTextTablesFi1330()
         {
@@ -134,7 +134,7 @@ namespace OPUS.DataAccess
         /// This is the next step in the Finnish chain, from 1330 to 1332. Its "from" value must
         /// match the "to" value of the previous method.
         /// </summary>
-        [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1330, OpusBuild.FinlandR1,
+        [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1330, OPUS.Main.OpusBuild.Finland,
             OpusAppVer.Opus60, (short)1332)]
         public SP SelectRecordTextTablesFi1332()
         {
@@ -233,7 +233,7 @@ namespace OPUS.DataAccess
         /// the Norway2011 build.
         /// </summary>
         [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1284, 
-            OpusBuild.Norway2011, OpusAppVer.Opus60, (short)1286)]
+            OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus60, (short)1286)]
             public SP SelectRecordTextTablesNo1286()
         {
             // These constructor versions mirror the attribute's 1284 to 1286 range.
@@ -328,7 +328,7 @@ namespace OPUS.DataAccess
         /// "to" value of the previous Norwegian method.
         /// </summary>
         [OpusDB("SelectRecordTextTables", (short)2200, OpusAppVer.Opus60, (short)1286,
-            OpusBuild.Norway2011, OpusAppVer.Opus60, (short)1330)]
+            OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus60, (short)1330)]
         public SP SelectRecordTextTablesNo1330()
         {
             // These constructor versions mirror the attribute's 1286 to 1330 range.

@@ -8,14 +8,13 @@ namespace OPUS.DataAccess
     /// build. The build pair in the OpusDB attribute always matches the pair passed to the SP
     /// constructor. Change both together when adding a version.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// This buffer is shared by every method in the class. Each method sets it to an empty
         /// string before appending, so text from an earlier call is never carried into the next
         /// definition.
         /// </summary>
-        private String _commandLine;
 
         #region SelectRecordTextTables
         /// <summary>

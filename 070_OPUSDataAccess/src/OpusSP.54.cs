@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// applies to. Adjacent methods share their boundary: this range ends at 2192, and the next
         /// one starts there.
         /// </summary>
-        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1332, OpusBuild.All, OpusAppVer.Opus71, 2192)]
+        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1332, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2192)]
         public SP SelectRecordTextTablesNo2192()
         {
             SP sp = new SP("SelectRecordTextTables", OpusAppVer.Opus60, 1512, "", OpusAppVer.Opus71, 2192);
@@ -172,7 +172,7 @@ namespace OPUS.DataAccess
         /// This range starts where the previous script ends and ends where the next one starts. The
         /// query differs from the previous range only by the insurance-code exclusion in the join.
         /// </summary>
-        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus71, 2192, OpusBuild.All, OpusAppVer.Opus71, 2767)]
+        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus71, 2192, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2767)]
         public SP SelectRecordTextTablesNo2767()
         {
             SP sp = new SP("SelectRecordTextTables", OpusAppVer.Opus71, 2192, "", OpusAppVer.Opus71, 2767);
@@ -304,7 +304,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus71, 2767, OpusBuild.All, OpusAppVer.Opus71, 2911)]
+        [OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus71, 2767, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2911)]
         public SP SelectRecordTextTables2911()
         {
             SP sp = new SP("SelectRecordTextTables", OpusAppVer.Opus71, 2767, "", OpusAppVer.Opus71, 2911);
@@ -448,7 +448,7 @@ namespace OPUS.DataAccess
         /// This is the earliest booking script, covering versions from 0 up to 1199. It returns the
         /// booking row plus a count of journal entries.
         /// </summary>
-        [OpusDB("SelectBookingByID", 1770, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus60, 1199)]
+        [OpusDB("SelectBookingByID", 1770, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1199)]
         public SP SelectBookingByID1199()
         {
             SP sp = new SP("SelectBookingByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1199);

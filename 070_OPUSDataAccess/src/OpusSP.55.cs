@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// The attribute and the SP constructor describe the same version range, from Opus60 build
         /// 1159 to Opus60 build 1199, and they must be kept in step.
         /// </summary>
-        [OpusDB("SelectBookingDynamicByID", 1780, OpusAppVer.Opus60, 1159, OpusBuild.We, OpusAppVer.Opus60, 1199)]
+        [OpusDB("SelectBookingDynamicByID", 1780, OpusAppVer.Opus60, 1159, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1199)]
         public SP SelectBookingDynamicByID1199()
         {
             // The SP carries the same procedure name and version range as the OpusDB attribute
@@ -114,7 +114,7 @@ namespace OPUS.DataAccess
         /// This is the first definition of this procedure, starting from build 0. It is followed by
         /// the 2911 variant below, which starts where this one ends, at build 1201.
         /// </summary>
-        [OpusDB("SelectMaterialbondingByOCode", 2165, OpusAppVer.Opus60, 0, OpusBuild.We, OpusAppVer.Opus60, 1201)]
+        [OpusDB("SelectMaterialbondingByOCode", 2165, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1201)]
         public SP SelectMaterialbondingByOCode1201()
         {
             SP sp = new SP("SelectMaterialbondingByOCode",
@@ -146,7 +146,7 @@ namespace OPUS.DataAccess
         /// This variant starts at build 1201, which is where SelectMaterialbondingByOCode1201 ends,
         /// so the two ranges meet without a gap.
         /// </summary>
-        [OpusDB("SelectMaterialbondingByOCode", 2165, OpusAppVer.Opus60, 1201, OpusBuild.We, OpusAppVer.Opus71, 2911)]
+        [OpusDB("SelectMaterialbondingByOCode", 2165, OpusAppVer.Opus60, 1201, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2911)]
 
         public SP SelectMaterialbondingByOCode2911()
         {
@@ -236,7 +236,7 @@ namespace OPUS.DataAccess
         /// The range runs from Opus60 build 1186 to build 1204, and the SP constructor below must
         /// carry the same values.
         /// </summary>
-        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1186, OpusBuild.We, OpusAppVer.Opus60, 1204)]
+        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1186, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1204)]
         public SP SelectGhostBookingDynamic1204()
         {
             SP sp = new SP("SelectGhostBookingDynamic",

@@ -7,7 +7,7 @@ namespace OPUS.DataAccess {
     {
         #region Stored Procedures
 
-        [OpusDB("SelectEmptyWorkingHour", 2296, OpusAppVer.Opus60, 1162, OpusBuild.Define, OpusAppVer.Opus60, 1209)]
+        [OpusDB("SelectEmptyWorkingHour", 2296, OpusAppVer.Opus60, 1162, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1209)]
 
         public SP SelectEmptyWorkingHour1209()
         {
@@ -179,7 +179,7 @@ namespace OPUS.DataAccess {
         }
 
 
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1195, OpusBuild.Define, OpusAppVer.Opus60, 1220)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1195, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1220)]
 
         public SP InsertEmployee1220()
         {
@@ -288,7 +288,7 @@ namespace OPUS.DataAccess {
         }
 
 
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1220, OpusBuild.Define, OpusAppVer.Opus60, 1251)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1220, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1251)]
 
         public SP InsertEmployee1251()
         {
@@ -380,7 +380,7 @@ namespace OPUS.DataAccess {
         }
 
 
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1150, OpusBuild.Define, OpusAppVer.Opus60, 1220)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1150, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1220)]
 
         public SP SelectEmployeeByID1220()
         {
@@ -411,7 +411,7 @@ namespace OPUS.DataAccess {
         }
 
 
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1220, OpusBuild.Define, OpusAppVer.Opus60, 1236)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1220, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1236)]
 
         public SP SelectEmployeeByID1236()
         {
@@ -440,7 +440,7 @@ namespace OPUS.DataAccess {
         }
 
 
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1236, OpusBuild.Define, OpusAppVer.Opus60, 1251)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1236, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1251)]
 
         public SP SelectEmployeeByID1251()
         {
@@ -469,7 +469,7 @@ namespace OPUS.DataAccess {
         }
 
 
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1150, OpusBuild.Define, OpusAppVer.Opus60, 1220)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1150, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1220)]
 
         public SP SelectEmployeeList1220()
         {

@@ -9,17 +9,16 @@ namespace OPUS.DataAccess
     /// the build range it covers. The attribute and the SP constructor repeat the same name,
     /// version and build numbers, so a new version has to change both together.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// This field is shared by every method, and each method resets it to an empty string
         /// before building its script.
         /// </summary>
-        private string _commandLine;
 
         #region SelectEmployeeList_OpusAppVer.Opus60_OpusBuild.1220_OpusBuild.1236
 
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1220, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1236)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1220, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1236)]
         public SP SelectEmployeeList1236()
         {
             // This version covers builds 1220 to 1236 of Opus60. The next version starts at 1236,
@@ -58,7 +57,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version takes over from build 1236, where the previous version ends.
         /// </summary>
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1236, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1252)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1236, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1252)]
         public SP SelectEmployeeList1252()
         {
             var mySP = new SP("SelectEmployeeList", OpusAppVer.Opus60, 1236, "", OpusAppVer.Opus60, 1252);
@@ -94,7 +93,7 @@ namespace OPUS.DataAccess
         /// This version covers builds 1195 to 1220, and the next UpdateEmployee version starts at
         /// 1220.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 1195, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1220)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 1195, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1220)]
         public SP UpdateEmployee1220()
         {
             var mySP = new SP("UpdateEmployee", OpusAppVer.Opus60, 1195, "", OpusAppVer.Opus60, 1220);
@@ -262,7 +261,7 @@ namespace OPUS.DataAccess
         /// This version covers builds 1220 to 1251. It matches the 1220 version except for the
         /// added MaxRecEachDay parameter.
         /// </summary>
-        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 1220, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1251)]
+        [OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 1220, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1251)]
         public SP UpdateEmployee1251()
         {
             var mySP = new SP("UpdateEmployee", OpusAppVer.Opus60, 1220, "", OpusAppVer.Opus60, 1251);
@@ -418,7 +417,7 @@ namespace OPUS.DataAccess
         /// This version covers builds 1159 to 1220. Both switches default to 0, so a call with no
         /// arguments returns only the planner table.
         /// </summary>
-        [OpusDB("SelectPlannerDynamic", 1640, OpusAppVer.Opus60, 1159, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1220)]
+        [OpusDB("SelectPlannerDynamic", 1640, OpusAppVer.Opus60, 1159, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1220)]
         public SP SelectPlannerDynamic1220()
         {
             var mySP = new SP("SelectPlannerDynamic", OpusAppVer.Opus60, 1159, "", OpusAppVer.Opus60, 1220);
@@ -462,7 +461,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Build 0 as the start means this version applies from the first Opus60 build up to 1222.
         /// </summary>
-        [OpusDB("SelectWorkDayList", 2270, OpusAppVer.Opus60, 0, OpusBuild.MaxBuild, OpusAppVer.Opus60, 1222)]
+        [OpusDB("SelectWorkDayList", 2270, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1222)]
         public SP SelectWorkDayList1222()
         {
             var mySP = new SP("SelectWorkDayList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1222);

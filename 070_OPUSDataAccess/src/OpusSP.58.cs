@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
         /// the build where the next begins, as with 1184 and 1226 here, or 1228 for the planner
         /// procedures.
         /// </summary>
-        [OpusDB("SelectMaterialBondingColor", 2161, OpusAppVer.Opus60, 1184, OpusBuild.Max, OpusAppVer.Opus60, 1226)]
+        [OpusDB("SelectMaterialBondingColor", 2161, OpusAppVer.Opus60, 1184, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1226)]
         public SP SelectMaterialBondingColor1226()
         {
             // The SP definition repeats the name and version span so the caller can choose which
@@ -60,7 +60,7 @@ _commandLine += "	order by FullName\n";
             return SPDef;
         }
 
-        [OpusDB("SelectPlannerByID", 1580, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1228)]
+        [OpusDB("SelectPlannerByID", 1580, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1228)]
         public SP SelectPlannerByID1228()
         {
             SP SPDef = new SP("SelectPlannerByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1128);
@@ -89,7 +89,7 @@ _commandLine += "RETURN\n";
             return SPDef;
         }
 
-        [OpusDB("InsertPlanner", 1590, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1228)]
+        [OpusDB("InsertPlanner", 1590, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1228)]
         public SP InsertPlanner1228()
         {
             SP SPDef = new SP("InsertPlanner", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1128);
@@ -136,7 +136,7 @@ _commandLine += "Exec SelectPlannerByID @@Identity\n";
             return SPDef;
         }
 
-        [OpusDB("InsertPlanner", 1590, OpusAppVer.Opus60, 1228, OpusBuild.Max, OpusAppVer.Opus60, 1263)]
+        [OpusDB("InsertPlanner", 1590, OpusAppVer.Opus60, 1228, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1263)]
         public SP InsertPlanner1263()
         {
             // Same as InsertPlanner1228, except that the owning key is Business_ID instead of
@@ -178,7 +178,7 @@ _commandLine += "Exec SelectPlannerByID @@Identity\n";
             return SPDef;
         }
 
-        [OpusDB("UpdatePlanner", 1600, OpusAppVer.Opus60, 1228, OpusBuild.Max, OpusAppVer.Opus60, 1263)]
+        [OpusDB("UpdatePlanner", 1600, OpusAppVer.Opus60, 1228, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1263)]
         public SP UpdatePlanner1263()
         {
             SP SPDef = new SP("UpdatePlanner", OpusAppVer.Opus60, 1228, "", OpusAppVer.Opus60, 1263);
@@ -226,7 +226,7 @@ _commandLine += "Exec SelectPlannerByID @PlannerID\n";
             return SPDef;
         }
 
-        [OpusDB("UpdatePlanner", 1600, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1228)]
+        [OpusDB("UpdatePlanner", 1600, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1228)]
         public SP UpdatePlanner1228()
         {
             SP SPDef = new SP("UpdatePlanner", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1128);
@@ -270,7 +270,7 @@ _commandLine += "Exec SelectPlannerByID @PlannerID\n";
             return SPDef;
         }
 
-        [OpusDB("SelectPlannerList", 1620, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1228)]
+        [OpusDB("SelectPlannerList", 1620, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1228)]
         public SP SelectPlannerList1228()
         {
             SP SPDef = new SP("SelectPlannerList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1128);
@@ -305,7 +305,7 @@ _commandLine += "RETURN\n";
 
 
 
-        [OpusDB("UpdateSeFKPatient", 2680, OpusAppVer.Opus60, 1364, OpusBuild.Service, OpusAppVer.Opus60, 1405)]
+        [OpusDB("UpdateSeFKPatient", 2680, OpusAppVer.Opus60, 1364, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1405)]
         public SP UpdateSeFKPatient1405()
         {
             SP SPDef = new SP("UpdateSeFKPatient", OpusAppVer.Opus60, 1364, "", OpusAppVer.Opus60, 1405);
@@ -368,7 +368,7 @@ _commandLine += "RETURN\n";
             return SPDef;
         }
 
-        [OpusDB("UpdateSeFKPatient", 2680, OpusAppVer.Opus60, 1405, OpusBuild.Service, OpusAppVer.Opus71, 2048)]
+        [OpusDB("UpdateSeFKPatient", 2680, OpusAppVer.Opus60, 1405, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2048)]
         public SP UpdateSeFKPatient2048()
         {
             SP SPDef = new SP("UpdateSeFKPatient", OpusAppVer.Opus60, 1405, "", OpusAppVer.Opus71, 2048);
@@ -431,7 +431,7 @@ _commandLine += "RETURN\n";
         /// This version adds the four Stb parameters. The SET list and the INSERT column and value
         /// lists must each gain every new column, or one branch leaves it unchanged or NULL.
         /// </summary>
-        [OpusDB("UpdateSeFKPatient", 2680, OpusAppVer.Opus71, 2048, OpusBuild.Service, OpusAppVer.Opus71, 2563)]
+        [OpusDB("UpdateSeFKPatient", 2680, OpusAppVer.Opus71, 2048, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2563)]
         public SP UpdateSeFKPatient2563()
         {
             SP SPDef = new SP("UpdateSeFKPatient", OpusAppVer.Opus71, 2048, "", OpusAppVer.Opus71, 2563);

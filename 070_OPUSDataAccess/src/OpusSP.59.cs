@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
 		/// to 2563. Each one starts at the build where the one before it ends, so a new version
 		/// should begin at 2563.
 		/// </summary>
-		[OpusDB("InsertSeFKPatient", 2681, OpusAppVer.Opus60, 1364, OpusBuild.Windows, OpusAppVer.Opus60, 1405)]
+		[OpusDB("InsertSeFKPatient", 2681, OpusAppVer.Opus60, 1364, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1405)]
 		public SP InsertSeFKPatient1405()
 		{
 			// The SP constructor repeats the range from the OpusDB attribute: from Opus60 build
@@ -77,7 +77,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("InsertSeFKPatient", 2681, OpusAppVer.Opus60, 1405, OpusBuild.Windows, OpusAppVer.Opus71, 2048)]
+		[OpusDB("InsertSeFKPatient", 2681, OpusAppVer.Opus60, 1405, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2048)]
 		public SP InsertSeFKPatient2048()
 		{
 			// This version adds @FKRegistered. Callers targeting builds 1405 to 2048 must supply
@@ -133,7 +133,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("InsertSeFKPatient", 2681, OpusAppVer.Opus71, 2048, OpusBuild.Windows, OpusAppVer.Opus71, 2563)]
+		[OpusDB("InsertSeFKPatient", 2681, OpusAppVer.Opus71, 2048, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2563)]
 		public SP InsertSeFKPatient2563()
 		{
 			// This version adds the four Stb values after @FKRegistered. Their position at the end
@@ -202,7 +202,7 @@ namespace OPUS.DataAccess
 		/// The license profile procedures are registered for the WINCE build, unlike the
 		/// SeFKPatient procedures, which are registered for Windows.
 		/// </summary>
-		[OpusDB("InsertLicenseProfileInt", 5140, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("InsertLicenseProfileInt", 5140, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP InsertLicenseProfileInt1231()
 		{
 			SP newProc = new SP("InsertLicenseProfileInt", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);
@@ -242,7 +242,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("SelectLicenseProfileIntByPatientID", 5150, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("SelectLicenseProfileIntByPatientID", 5150, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP SelectLicenseProfileIntByPatientID1231()
 		{
 			SP newProc = new SP("SelectLicenseProfileIntByPatientID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);
@@ -268,7 +268,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("SelectLicenseProfileIntByID", 5160, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("SelectLicenseProfileIntByID", 5160, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP SelectLicenseProfileIntByID1231()
 		{
 			SP newProc = new SP("SelectLicenseProfileIntByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);
@@ -294,7 +294,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("SelectLicenseProfileIntList", 5170, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("SelectLicenseProfileIntList", 5170, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP SelectLicenseProfileIntList1231()
 		{
 			SP newProc = new SP("SelectLicenseProfileIntList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);
@@ -315,7 +315,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("UpdateLicenseProfileInt", 5180, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("UpdateLicenseProfileInt", 5180, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP UpdateLicenseProfileInt1231()
 		{
 			SP newProc = new SP("UpdateLicenseProfileInt", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);
@@ -351,7 +351,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("InsertLicenseProfileXmlInt", 5200, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("InsertLicenseProfileXmlInt", 5200, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP InsertLicenseProfileXmlInt1231()
 		{
 			SP newProc = new SP("InsertLicenseProfileXmlInt", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);
@@ -387,7 +387,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("SelectLicenseProfileXmlIntByID", 5210, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("SelectLicenseProfileXmlIntByID", 5210, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP SelectLicenseProfileXmlIntByID1231()
 		{
 			SP newProc = new SP("SelectLicenseProfileXmlIntByID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);
@@ -411,7 +411,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("SelectLicenseProfileXmlIntByLicenseProfileID", 5220, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("SelectLicenseProfileXmlIntByLicenseProfileID", 5220, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP SelectLicenseProfileXmlIntByLicenseProfileID1231()
 		{
 			SP newProc = new SP("SelectLicenseProfileXmlIntByLicenseProfileID", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);
@@ -444,7 +444,7 @@ namespace OPUS.DataAccess
 		/// version stops. Its method name ends in 2621 while the range ends at 2626. Selection goes
 		/// by the attribute values.
 		/// </summary>
-		[OpusDB("SelectLicenseProfileXmlIntByLicenseProfileID", 5220, OpusAppVer.Opus60, 1231, OpusBuild.WINCE, OpusAppVer.Opus71, 2626)]
+		[OpusDB("SelectLicenseProfileXmlIntByLicenseProfileID", 5220, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2626)]
 		public SP SelectLicenseProfileXmlIntByLicenseProfileID2621()
 		{
 			SP newProc = new SP("SelectLicenseProfileXmlIntByLicenseProfileID", OpusAppVer.Opus60, 1231, "", OpusAppVer.Opus71, 2626);
@@ -473,7 +473,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("SelectLicenseProfileXmlIntList",5230, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("SelectLicenseProfileXmlIntList",5230, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP SelectLicenseProfileXmlIntList1231()
 		{
 			SP newProc = new SP("SelectLicenseProfileXmlIntList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);
@@ -494,7 +494,7 @@ namespace OPUS.DataAccess
 			return newProc;
 		}
 
-		[OpusDB("UpdateLicenseProfileXmlInt",5240, OpusAppVer.Opus60, 0, OpusBuild.WINCE, OpusAppVer.Opus60, 1231)]
+		[OpusDB("UpdateLicenseProfileXmlInt",5240, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1231)]
 		public SP UpdateLicenseProfileXmlInt1231()
 		{
 			SP newProc = new SP("UpdateLicenseProfileXmlInt", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1231);

@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
     /// Holds factory methods that each describe one versioned stored procedure as an SP object
     /// carrying its name, version range and creation script.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         
         
@@ -16,14 +16,14 @@ namespace OPUS.DataAccess
         /// change to one must be made to the other or the two descriptions of this procedure will
         /// disagree.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2149, OpusBuild.xOpus, OpusAppVer.Opus71, 2153)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2149, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2153)]
         public SP SearchFreeWorkPeriodsBELSAVEL2153()
         {
             // The text in CommandLine is sent to the server as written, so any change to it
             // changes the procedure itself; the identifiers inside must keep matching the tables
             // and columns of the schema at these versions.
             return new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, 2149, "Stored procdure used by the internet timebook to retrieve free timeslots", 
-                    OpusBuild.xOpus, OpusAppVer.Opus71, 2153)
+                    OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2153)
             {
                 CommandLine = 
                     @"CREATE PROCEDURE[dbo].[Searchfreeworkperiodsitb] (@StartDate       DATETIME, 

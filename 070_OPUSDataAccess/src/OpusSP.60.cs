@@ -8,16 +8,15 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Contains all stored procedures to be called when the Opus database object target is checked.
     /// </summary>
-	internal class OpusSP 
+	internal partial class OpusSP 
 	{
-		private string _commandLine;
 
         /// <summary>
         /// Opus 6.0
         /// F421458
         /// SelectGhostBookingDynamic must be updated.
         /// </summary>
-        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1186, OpusBuild.Version,
+        [OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus60, 1186, OPUS.Main.OpusBuild.General,
         OpusAppVer.Opus60, 1234)]
         public SP SelectGhostBookingDynamic1234()
         {
@@ -177,7 +176,7 @@ namespace OPUS.DataAccess
 		/// F425338
         /// SelectMaterialBondingColor must be updated.
         /// </summary>
-        [OpusDB("SelectMaterialBondingColor", 2161, OpusAppVer.Opus60, 1226, OpusBuild.Version,
+        [OpusDB("SelectMaterialBondingColor", 2161, OpusAppVer.Opus60, 1226, OPUS.Main.OpusBuild.General,
         OpusAppVer.Opus60, 1241)]
         public SP SelectMaterialBondingColor1241()
         {
@@ -235,7 +234,7 @@ namespace OPUS.DataAccess
 		/// F429648
         /// SelectMaterialBondingColor must be updated.
         /// </summary>
-        [OpusDB("SelectMaterialBondingColor", 2161, OpusAppVer.Opus60, 1241, OpusBuild.Version,
+        [OpusDB("SelectMaterialBondingColor", 2161, OpusAppVer.Opus60, 1241, OPUS.Main.OpusBuild.General,
         OpusAppVer.Opus60, 1293)]
         public SP SelectMaterialBondingColor1293()
         {
@@ -292,7 +291,7 @@ namespace OPUS.DataAccess
 		/// External booking import.
 		/// InsertBookingImport must be updated.
 		/// </summary>
-		[OpusDB("InsertBookingImport", 7025, OpusAppVer.Opus62, 1718, OpusBuild.Version,
+		[OpusDB("InsertBookingImport", 7025, OpusAppVer.Opus62, 1718, OPUS.Main.OpusBuild.General,
 		OpusAppVer.Opus71, 2598)]
 		public SP InsertBookingImport2598()
 		{

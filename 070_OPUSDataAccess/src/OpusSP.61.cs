@@ -6,7 +6,7 @@ namespace OPUS.DataAccess
     internal partial class OpusSP
     {
         // SP: InsertBookingModel
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus60, 0, OpusBuild.UNDEFINED, OpusAppVer.Opus60, 1248)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1248)]
         public SP InsertBookingModel1248()
         {
             // The SP header repeats the range in the OpusDB attribute: the object name, then the
@@ -92,7 +92,7 @@ namespace OPUS.DataAccess
         /// This range starts at the build where the previous definition ends, so each build maps to
         /// exactly one definition.
         /// </summary>
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus60, 1248, OpusBuild.UNDEFINED, OpusAppVer.Opus71, 1938)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus60, 1248, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1938)]
         public SP InsertBookingModel1938()
         {
             SP sp = new SP(@"InsertBookingModel", OpusAppVer.Opus60, 1247, @"", OpusAppVer.Opus71, 1938);
@@ -156,7 +156,7 @@ namespace OPUS.DataAccess
         /// This range begins at build 1938, where InsertBookingModel1938 ends, and continues up to
         /// build 2052.
         /// </summary>
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 1938, OpusBuild.UNDEFINED, OpusAppVer.Opus71, 2052)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 1938, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2052)]
         public SP InsertBookingModel2052()
         {
             SP sp = new SP(@"InsertBookingModel", OpusAppVer.Opus71, 1938, @"", OpusAppVer.Opus71, 2052);
@@ -221,7 +221,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This range begins at build 2052 and continues up to build 2079.
         /// </summary>
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2052, OpusBuild.UNDEFINED, OpusAppVer.Opus71, 2079)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2052, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2079)]
         public SP InsertBookingModel2079()
         {
             SP sp = new SP(@"InsertBookingModel", OpusAppVer.Opus71, 2052, @"", OpusAppVer.Opus71, 2079);
@@ -285,7 +285,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This range begins at build 2079 and continues up to build 2120.
         /// </summary>
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2079, OpusBuild.UNDEFINED, OpusAppVer.Opus71, 2120)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2079, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2120)]
         public SP InsertBookingModel2120()
         {
             SP sp = new SP(@"InsertBookingModel", OpusAppVer.Opus71, 2079, @"", OpusAppVer.Opus71, 2120);
@@ -351,7 +351,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This range begins at build 2120 and continues up to build 2454.
         /// </summary>
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2120, OpusBuild.UNDEFINED, OpusAppVer.Opus71, 2454)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2120, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2454)]
         public SP InsertBookingModel2448()
         {
             SP sp = new SP(@"InsertBookingModel", OpusAppVer.Opus71, 2120, @"", OpusAppVer.Opus71, 2454);
@@ -416,7 +416,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This range begins at build 2454 and continues up to build 2468.
         /// </summary>
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2454, OpusBuild.UNDEFINED, OpusAppVer.Opus71, 2468)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2454, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2468)]
         public SP InsertBookingModel2468()
         {
             SP sp = new SP(@"InsertBookingModel", OpusAppVer.Opus71, 2454, @"", OpusAppVer.Opus71, 2468);
@@ -485,7 +485,7 @@ namespace OPUS.DataAccess
          /// This range begins at build 2468 and continues up to build 2547. Its SQL body is the
          /// same as the definition for build 2468.
          /// </summary>
-         [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2468, OpusBuild.UNDEFINED, OpusAppVer.Opus71, 2547)]
+         [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2468, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2547)]
         public SP InsertBookingModel2547()
         {
             SP sp = new SP(@"InsertBookingModel", OpusAppVer.Opus71, 2468, @"", OpusAppVer.Opus71, 2547);

@@ -14,7 +14,7 @@ namespace OPUS.DataAccess
 
         #region InsertBookingModel - Build 2598
 
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2547, OpusBuild.Obsolete, OpusAppVer.Opus71, 2598)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2547, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2598)]
         public SP InsertBookingModel2598()
         {
             // The start and end builds passed here repeat those in the attribute above. Keep the
@@ -99,7 +99,7 @@ Exec SelectBookingModelByID @ID
         /// This range starts at 2598, where the previous InsertBookingModel range ends, so the
         /// versions form an unbroken chain: 2547 to 2598, then to 2645, then to 2973.
         /// </summary>
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2598, OpusBuild.Obsolete, OpusAppVer.Opus71, 2645)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2598, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2645)]
         public SP InsertBookingModel2645()
         {
             SP _sp = new SP("InsertBookingModel", OpusAppVer.Opus71, 2598, "", OpusAppVer.Opus71, 2645);
@@ -175,7 +175,7 @@ Exec SelectBookingModelByID @ID
         /// <summary>
         /// This range continues the chain from 2645 to 2973.
         /// </summary>
-        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2645, OpusBuild.Obsolete, OpusAppVer.Opus71, 2973)]
+        [OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2645, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2973)]
         public SP InsertBookingModel2973()
         {
             SP _sp = new SP("InsertBookingModel", OpusAppVer.Opus71, 2645, "", OpusAppVer.Opus71, 2973);
@@ -255,7 +255,7 @@ Exec SelectBookingModelByID @ID
         /// This is the first UpdateBookingModel range and starts from build 0, so it covers
         /// installations with no earlier version.
         /// </summary>
-        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus60, 0, OpusBuild.Obsolete, OpusAppVer.Opus60, 1248)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1248)]
    public SP UpdateBookingModel1248()
    {
        SP _sp = new SP("UpdateBookingModel", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1248);
@@ -322,7 +322,7 @@ Exec SelectBookingModelByID @BookingModelID
         /// This range begins in Opus60 and ends in Opus71, so it spans an application version
         /// change.
         /// </summary>
-        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus60, 1247, OpusBuild.Obsolete, OpusAppVer.Opus71, 1938)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus60, 1247, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1938)]
    public SP UpdateBookingModel1938()
    {
        SP _sp = new SP("UpdateBookingModel", OpusAppVer.Opus60, 1247, "", OpusAppVer.Opus71, 1938);
@@ -388,7 +388,7 @@ Exec SelectBookingModelByID @BookingModelID
         /// <summary>
         /// This range continues from 1938 to 2052.
         /// </summary>
-        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 1938, OpusBuild.Obsolete, OpusAppVer.Opus71, 2052)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 1938, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2052)]
    public SP UpdateBookingModel2052()
    {
        SP _sp = new SP("UpdateBookingModel", OpusAppVer.Opus71, 1938, "", OpusAppVer.Opus71, 2052);
@@ -456,7 +456,7 @@ Exec SelectBookingModelByID @BookingModelID
         /// <summary>
         /// This range continues from 2052 to 2079.
         /// </summary>
-        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2052, OpusBuild.Obsolete, OpusAppVer.Opus71, 2079)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2052, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2079)]
    public SP UpdateBookingModel2079()
    {
        SP _sp = new SP("UpdateBookingModel", OpusAppVer.Opus71, 2052, "", OpusAppVer.Opus71, 2079);
@@ -525,7 +525,7 @@ Exec SelectBookingModelByID @BookingModelID
         /// <summary>
         /// This range continues from 2079 to 2120.
         /// </summary>
-        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2079, OpusBuild.Obsolete, OpusAppVer.Opus71, 2120)]
+        [OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2079, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2120)]
    public SP UpdateBookingModel2120()
    {
        SP _sp = new SP("UpdateBookingModel", OpusAppVer.Opus71, 2079, "", OpusAppVer.Opus71, 2120);

@@ -3,13 +3,12 @@ namespace OPUS.DataAccess
     using System;
     using OPUS.Main;
 
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// This field holds the script text that is built up during a single generator call. It is
         /// shared between methods, so concurrent calls on one instance would mix their scripts.
         /// </summary>
-        private string _commandLine;
 
         /// <summary>
         /// The attribute registers this generator for the InsertBusiness procedure with the version
@@ -17,7 +16,7 @@ namespace OPUS.DataAccess
         /// must be kept in step.
         /// </summary>
         [
-        OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 0x4a8, OpusBuild.Max, OpusAppVer.Opus60, 0x4e2)
+        OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 0x4a8, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 0x4e2)
         ]
         public SP InsertBusiness1250()
         {
@@ -168,7 +167,7 @@ namespace OPUS.DataAccess
         /// InsertBusiness.
         /// </summary>
         [
-        OpusDB("UpdateBusiness", 0x325, OpusAppVer.Opus60, 0x4a8, OpusBuild.Max, OpusAppVer.Opus60, 0x4e2)
+        OpusDB("UpdateBusiness", 0x325, OpusAppVer.Opus60, 0x4a8, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 0x4e2)
         ]
         public SP UpdateBusiness1250()
         {

@@ -3,7 +3,6 @@ namespace OPUS.DataAccess {
   using OPUS.BusinessLogic;
   using System.Data.SqlClient;
   using OPUS.Main;
-  using Attributes;
 
   /// <summary>
   /// Contains all stored procedures.
@@ -15,7 +14,7 @@ namespace OPUS.DataAccess {
     /// The attribute and the SP constructor carry the same name and version range, 1250 to 1279;
     /// keep them in step when adding a newer version.
     /// </summary>
-    [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 1250, OpusBuild.Any, OpusAppVer.Opus60, 1279)]
+    [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 1250, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1279)]
     public SP UpdateBusiness1279() { 
       SP SP = new SP("UpdateBusiness", OpusAppVer.Opus60, 1250, "", OpusAppVer.Opus60, 1279); 
       _commandLine = "";
@@ -238,7 +237,7 @@ namespace OPUS.DataAccess {
     /// <summary>
     /// This version covers 1192 to 1250, and 1250 is where the 1279 version starts.
     /// </summary>
-    [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1192, OpusBuild.Any, OpusAppVer.Opus60, 1250)]
+    [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1192, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1250)]
     public SP GetBusinessWithEcoSettings1250() { 
       // The constructor's start value, 11, differs from the attribute's 1192.
       SP SP = new SP("GetBusinessWithEcoSettings", OpusAppVer.Opus60, 11, "", OpusAppVer.Opus60, 1250); 
@@ -292,7 +291,7 @@ namespace OPUS.DataAccess {
     /// This version covers 1250 to 1279 and returns the same three result sets, in the same order,
     /// as the earlier version.
     /// </summary>
-    [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1250, OpusBuild.Any, OpusAppVer.Opus60, 1279)]
+    [OpusDB("GetBusinessWithEcoSettings", 1535, OpusAppVer.Opus60, 1250, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1279)]
     public SP GetBusinessWithEcoSettings1279() { 
       SP SP = new SP("GetBusinessWithEcoSettings", OpusAppVer.Opus60, 1250, "", OpusAppVer.Opus60, 1279); 
       _commandLine = "";

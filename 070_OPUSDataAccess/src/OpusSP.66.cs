@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
 		/// Changing one without the other leaves the registration and the built procedure out of
 		/// step.
 		/// </summary>
-		[OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 1250, OPUS.Main.OpusBuild.All, OpusAppVer.Opus60, 1279)]
+		[OpusDB("InsertBusiness", 800, OpusAppVer.Opus60, 1250, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1279)]
 		public SP InsertBusiness1279()
 		{
             // The SP covers Opus60 build 1250 up to 1279. The empty string is passed through as
@@ -152,7 +152,7 @@ namespace OPUS.DataAccess
 		}
 
 		// Increments SelectRecordTextTables adding insurancetable metadata
-		[OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1332, OPUS.Main.OpusBuild.All, OpusAppVer.Opus60, 1359)]
+		[OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1332, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1359)]
 		public SP SelectRecordTextTables1359()
 		{
             // This procedure text is registered for Opus60 builds 1332 to 1359.
@@ -304,7 +304,7 @@ namespace OPUS.DataAccess
 		}
 
 		// Same procedure as 1359, registered for the next build step
-		[OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1359, OPUS.Main.OpusBuild.All, OpusAppVer.Opus60, 1363)]
+		[OpusDB("SelectRecordTextTables", 2200, OpusAppVer.Opus60, 1359, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1363)]
 		public SP SelectRecordTextTables1363()
 		{
             // This builds the same text as the 1359 builder, registered for builds 1359 to 1363.

@@ -2,15 +2,14 @@ namespace OPUS.DataAccess
 {
     using System;
 
-    internal class OpusSP
+    internal partial class OpusSP
     {
-        private string _commandLine;
 
         /// <summary>
         /// Builds the SelectBookingModelDynamic script. The version values in the attribute and in
         /// the SP constructor are kept identical.
         /// </summary>
-        [OpusDB("SelectBookingModelDynamic", (short)1980, OpusAppVer.Opus71, (short)2079, OPUS.Main.OpusBuild.CurrentBuild, OpusAppVer.Opus71, (short)2120)]
+        [OpusDB("SelectBookingModelDynamic", (short)1980, OpusAppVer.Opus71, (short)2079, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2120)]
         public OPUS.DataAccess.SP SelectBookingModelDynamic2120()
         {
             OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectBookingModelDynamic", OpusAppVer.Opus71, (short)2079, "", OpusAppVer.Opus71, (short)2120);
@@ -213,7 +212,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("SelectNewCustomerNo", (short)135, OpusAppVer.Opus60, (short)1140, OPUS.Main.OpusBuild.CurrentBuild, OpusAppVer.Opus60, (short)1282)]
+        [OpusDB("SelectNewCustomerNo", (short)135, OpusAppVer.Opus60, (short)1140, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1282)]
         public OPUS.DataAccess.SP SelectNewCustomerNo1282()
         {
             OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectNewCustomerNo", OpusAppVer.Opus60, (short)1140, "", OpusAppVer.Opus60, (short)1282);
@@ -397,7 +396,7 @@ namespace OPUS.DataAccess
         /// PreblockModel is always returned, and the two flags each add one optional set in a fixed
         /// order.
         /// </summary>
-        [OpusDB("SelectPreblockModelDynamic", (short)2650, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.CurrentBuild, OpusAppVer.Opus60, (short)1283)]
+        [OpusDB("SelectPreblockModelDynamic", (short)2650, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1283)]
         public OPUS.DataAccess.SP SelectPreblockModelDynamic1283()
         {
             OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectPreblockModelDynamic", OpusAppVer.Opus60, (short)0, "", OpusAppVer.Opus60, (short)1283);
@@ -436,7 +435,7 @@ namespace OPUS.DataAccess
         /// Builds the SelectPreblockModelDynamic script for the later version range. It matches the
         /// earlier script except for an extra set at the end.
         /// </summary>
-        [OpusDB("SelectPreblockModelDynamic", (short)2650, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.CurrentBuild, OpusAppVer.Opus71, (short)2120)]
+        [OpusDB("SelectPreblockModelDynamic", (short)2650, OpusAppVer.Opus60, (short)1283, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2120)]
         public OPUS.DataAccess.SP SelectPreblockModelDynamic2120()
         {
             OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("SelectPreblockModelDynamic", OpusAppVer.Opus60, (short)1283, "", OpusAppVer.Opus71, (short)2120);
@@ -480,7 +479,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Builds the InsertPreblockModel script. It inserts one template and returns that row.
         /// </summary>
-        [OpusDB("InsertPreblockModel", (short)2651, OpusAppVer.Opus60, (short)1872, OPUS.Main.OpusBuild.CurrentBuild, OpusAppVer.Opus71, (short)2468)]
+        [OpusDB("InsertPreblockModel", (short)2651, OpusAppVer.Opus60, (short)1872, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2468)]
         public OPUS.DataAccess.SP InsertPreblockModel2468()
         {
             OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("InsertPreblockModel", OpusAppVer.Opus60, (short)1872, "", OpusAppVer.Opus71, (short)2468);
@@ -521,7 +520,7 @@ namespace OPUS.DataAccess
         /// Builds the UpdatePreblockModel script. It updates one template under an optimistic
         /// timestamp check and returns that row.
         /// </summary>
-        [OpusDB("UpdatePreblockModel", (short)2652, OpusAppVer.Opus60, (short)1872, OPUS.Main.OpusBuild.CurrentBuild, OpusAppVer.Opus71, (short)2468)]
+        [OpusDB("UpdatePreblockModel", (short)2652, OpusAppVer.Opus60, (short)1872, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2468)]
         public OPUS.DataAccess.SP UpdatePreblockModel2468()
         {
             OPUS.DataAccess.SP sp = new OPUS.DataAccess.SP("UpdatePreblockModel", OpusAppVer.Opus60, (short)1872, "", OpusAppVer.Opus71, (short)2468);

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
 		/// Applies from version 1183 up to 1186, so it replaces an earlier script rather than being
 		/// a first install.
 		/// </summary>
-		[OpusDB("SelectGhostBookingDynamic", (Int16) 2630, OpusAppVer.Opus60, (Int16) 1183 , OpusBuild.NoBuildLimit, OpusAppVer.Opus60, (Int16) 1186)]			
+		[OpusDB("SelectGhostBookingDynamic", (Int16) 2630, OpusAppVer.Opus60, (Int16) 1183 , OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (Int16) 1186)]			
 		public SP SelectGhostBookingDynamic1186()
 		{		
 			SP SPrec = new SP("SelectGhostBookingDynamic", OpusAppVer.Opus60, (Int16) 1183, ""  ,  OpusAppVer.Opus60 , (Int16) 1186 );         			

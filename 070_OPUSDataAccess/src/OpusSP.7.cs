@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
     /// method describes the same procedure, so the attribute and the returned SP describe one
     /// script and belong together when either is edited.
     /// </summary>
-    internal class OpusSP
+    internal partial class OpusSP
     {
         /// <summary>
         /// The name, OpusAppVer.Opus71, 2153 and 2187 appear both here and in the SP constructor
@@ -23,7 +23,7 @@ namespace OPUS.DataAccess
             ,6501
             ,OpusAppVer.Opus71
             ,2153
-            ,OpusBuild.Undefined
+            ,OPUS.Main.OpusBuild.General
             ,OpusAppVer.Opus71
             ,2187)]
         public SP SearchFreeWorkPeriodsBELSAVEL2187()

@@ -2,7 +2,7 @@ namespace OPUS.DataAccess
 {
 internal partial class OpusSP
 {
-[OpusDB("InsertGhostBooking", (short)2640, OpusAppVer.Opus71, (short)1820, OPUS.Main.OpusBuild.Max, OpusAppVer.Opus71, (short)2598)]
+[OpusDB("InsertGhostBooking", (short)2640, OpusAppVer.Opus71, (short)1820, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2598)]
 public SP InsertGhostBooking2598()
 {
 	SP sp = new SP("InsertGhostBooking", OpusAppVer.Opus71, (short)1820, "", OpusAppVer.Opus71, (short)2598);
@@ -186,7 +186,7 @@ public SP InsertGhostBooking2598()
 	return sp;
 }
         
-[OpusDB("UpdateGhostBooking", (short)2641, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.Max, OpusAppVer.Opus71, (short)1820)]
+[OpusDB("UpdateGhostBooking", (short)2641, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1820)]
 public SP UpdateGhostBooking1820()
 {
 	SP sp = new SP("UpdateGhostBooking", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus71, (short)1820);
@@ -251,7 +251,7 @@ public SP UpdateGhostBooking1820()
 	return sp;
 }
             		
-[OpusDB("UpdateGhostBooking", (short)2641, OpusAppVer.Opus71, (short)1820, OPUS.Main.OpusBuild.Max, OpusAppVer.Opus71, (short)2598)]
+[OpusDB("UpdateGhostBooking", (short)2641, OpusAppVer.Opus71, (short)1820, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2598)]
 public SP UpdateGhostBooking2598()
 {
 	SP sp = new SP("UpdateGhostBooking", OpusAppVer.Opus71, (short)1820, "", OpusAppVer.Opus71, (short)2598);
@@ -317,7 +317,7 @@ public SP UpdateGhostBooking2598()
 /// #EmptyBlocksEmployee. The procedure does not create that table (the CREATE TABLE is commented
 /// out), so it must already exist in the calling session. Otherwise every INSERT fails.
 /// </summary>
-[OpusDB("SelectEmptyEmployee", (short)2297, OpusAppVer.Opus60, (short)1122, OPUS.Main.OpusBuild.Max, OpusAppVer.Opus60, (short)1290)]
+[OpusDB("SelectEmptyEmployee", (short)2297, OpusAppVer.Opus60, (short)1122, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1290)]
 public SP SelectEmptyEmployee1290()
 {
 	SP sp = new SP("SelectEmptyEmployee", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, (short)1290);
@@ -492,7 +492,7 @@ public SP SelectEmptyEmployee1290()
 /// Builds SelectBusinessByID, which returns two result sets: the business row(s) first, then the
 /// matching ImageActor rows.
 /// </summary>
-[OpusDB("SelectBusinessByID", (short)270, OpusAppVer.Opus60, (short)1144, OPUS.Main.OpusBuild.Max, OpusAppVer.Opus60, (short)1305)]
+[OpusDB("SelectBusinessByID", (short)270, OpusAppVer.Opus60, (short)1144, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1305)]
 public SP SelectBusinessByID1305()
 {
 	SP sp = new SP("SelectBusinessByID", OpusAppVer.Opus60, (short)1144, "", OpusAppVer.Opus60, (short)1305);

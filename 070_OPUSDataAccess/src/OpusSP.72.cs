@@ -1,4 +1,3 @@
-using OPUS.Core;
 using OPUS.Main;
 
 namespace OPUS.DataAccess
@@ -10,7 +9,7 @@ namespace OPUS.DataAccess
 		/// 1315, so the two InsertEmployee scripts form a continuous chain. If either boundary
 		/// changes, the other script must change with it, or a gap or overlap appears.
 		/// </summary>
-		[OpusDB("InsertEmployee", (short)170, OpusAppVer.Opus60, (short)1251, OpusBuild.CurrentBuild, OpusAppVer.Opus60, (short)1315)]
+		[OpusDB("InsertEmployee", (short)170, OpusAppVer.Opus60, (short)1251, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1315)]
 		public SP InsertEmployee1315()
 		{
 			// The SP carries the same name and version bounds as the attribute above. Keep the two
@@ -124,7 +123,7 @@ namespace OPUS.DataAccess
 		/// This range, build 1315 to 1434, follows straight on from InsertEmployee1315. The script
 		/// is the same except for the two new parameters, Specialist and ServicePermission.
 		/// </summary>
-		[OpusDB("InsertEmployee", (short)170, OpusAppVer.Opus60, (short)1315, OpusBuild.CurrentBuild, OpusAppVer.Opus60, (short)1434)]
+		[OpusDB("InsertEmployee", (short)170, OpusAppVer.Opus60, (short)1315, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1434)]
 		public SP InsertEmployee1434()
 		{
 			SP result =
@@ -226,7 +225,7 @@ namespace OPUS.DataAccess
 		/// InsertEmployee1315. The parameter lists of the two procedures must stay aligned for the
 		/// same build.
 		/// </summary>
-		[OpusDB("UpdateEmployee", (short)700, OpusAppVer.Opus60, (short)1251, OpusBuild.CurrentBuild, OpusAppVer.Opus60, (short)1315)]
+		[OpusDB("UpdateEmployee", (short)700, OpusAppVer.Opus60, (short)1251, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, (short)1315)]
 		public SP UpdateEmployee1315()
 		{
 			SP result =

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
 		/// The attribute and the SP constructor carry the same build range, Opus60 1315 to Opus60
 		/// 1434. Keep the two in step when changing either.
 		/// </summary>
-		[OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 1315, OpusBuild.any, OpusAppVer.Opus60, 1434)]
+		[OpusDB("UpdateEmployee", 700, OpusAppVer.Opus60, 1315, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1434)]
 		public SP UpdateEmployee1434()
 		{
 
@@ -201,7 +201,7 @@ namespace OPUS.DataAccess
 		/// This is the first SelectEmployeeByID version. Each later version starts at the build
 		/// where the previous one ends, so the ranges follow on from one another.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1251, OpusBuild.any, OpusAppVer.Opus60, 1315)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1251, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1315)]
 		public SP SelectEmployeeByID1315()
 		{
 			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, 1251, "", OpusAppVer.Opus60, 1315);
@@ -235,7 +235,7 @@ namespace OPUS.DataAccess
 
 			return (newSP);
 		}
-		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1315, OpusBuild.any, OpusAppVer.Opus60, 1398)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1315, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1398)]
 		public SP SelectEmployeeByID1398()
 		{
 			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, 1315, "", OpusAppVer.Opus60, 1398);
@@ -265,7 +265,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// This version adds DisplayedPersonalNo to the result set.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1398, OpusBuild.any, Main.OpusAppVer.Opus60, 1434)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1398, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1434)]
 		public SP SelectEmployeeByID1434()
 		{
 			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, 1398, "", OpusAppVer.Opus60, 1334);
@@ -296,7 +296,7 @@ namespace OPUS.DataAccess
 		/// This version adds Country after PersonalNo. UpdateEmployee takes no Country parameter,
 		/// so this column is read-only here.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1434, OpusBuild.any, Main.OpusAppVer.Opus62, 1646)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1434, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1646)]
 		public SP SelectEmployeeByID1646()
 		{
 			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, 1434, "", OpusAppVer.Opus62, 1646);
@@ -327,7 +327,7 @@ namespace OPUS.DataAccess
 		/// This version adds OptionalEmployeeNo next to EmployeeNo. It is returned as stored,
 		/// without padding.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1646, OpusBuild.any, Main.OpusAppVer.Opus70, 1795)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus60, 1646, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1795)]
 		public SP SelectEmployeeByID1795()
 		{
 			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus60, 1646, "", OpusAppVer.Opus70, 1795);
@@ -357,7 +357,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// This version adds EmailExtranet to the result set.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus70, 1795, OpusBuild.any, Main.OpusAppVer.Opus70, 1802)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus70, 1795, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1802)]
 		public SP SelectEmployeeByID1802()
 		{
 			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus70, 1795, "", OpusAppVer.Opus70, 1802);
@@ -387,7 +387,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// This version adds HasDNumber to the result set.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus70, 1802, OpusBuild.any, Main.OpusAppVer.Opus70, 1804)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus70, 1802, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1804)]
 		public SP SelectEmployeeByID1804()
 		{
 			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus70, 1802, "", OpusAppVer.Opus70, 1804);
@@ -421,7 +421,7 @@ namespace OPUS.DataAccess
 		/// their last four digits. Callers that compare the text form will see different values
 		/// across this build.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus70, 1804, OpusBuild.any, OpusAppVer.Opus70, 1869)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus70, 1804, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1869)]
 		public SP SelectEmployeeByID1869()
 		{
 			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus70, 1804, "", OpusAppVer.Opus70, 1869);
@@ -455,7 +455,7 @@ namespace OPUS.DataAccess
 		/// The SELECT text here is the same as in the 1869 version. Only the build range in the
 		/// attribute and the constructor differs.
 		/// </summary>
-		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus70, 1869, OpusBuild.any, Main.OpusAppVer.Opus71, 1856)]
+		[OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus70, 1869, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1856)]
 		public SP SelectEmployeeByID1856()
 		{
 			SP newSP = new SP("SelectEmployeeByID", OpusAppVer.Opus70, 1869, "", OpusAppVer.Opus71, 1856);

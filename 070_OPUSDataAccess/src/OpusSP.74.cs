@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// should start at the previous end build and repeat the same numbers in the SP constructor
         /// below.
         /// </summary>
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 1856, OpusBuild.AllBuilds, OpusAppVer.Opus71, 1870)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 1856, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1870)]
         public SP SelectEmployeeByID1870()
         {
             // The version range passed here must match the OpusDB attribute above. A mismatch
@@ -60,7 +60,7 @@ namespace OPUS.DataAccess
         /// This version starts at build 1870, where SelectEmployeeByID1870 ends, and ends at 1925.
         /// Its script text is identical to the previous version.
         /// </summary>
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 1870, OpusBuild.AllBuilds, OpusAppVer.Opus71, 1925)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 1870, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1925)]
         public SP SelectEmployeeByID1925()
         {
             SP _sp = new SP("SelectEmployeeByID", OpusAppVer.Opus71, 1870, "", OpusAppVer.Opus71, 1925);
@@ -88,7 +88,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers builds 1925 to 2379 and adds WorkerGroup_ID to the select list.
         /// </summary>
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 1925, OpusBuild.AllBuilds, OpusAppVer.Opus71, 2379)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 1925, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2379)]
         public SP SelectEmployeeByID2379()
         {
             SP _sp = new SP("SelectEmployeeByID", OpusAppVer.Opus71, 1925, "", OpusAppVer.Opus71, 2379);
@@ -117,7 +117,7 @@ namespace OPUS.DataAccess
         /// This version covers builds 2379 to 2388 and adds EPrescriptionUsername and
         /// EPrescriptionPassword.
         /// </summary>
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2379, OpusBuild.AllBuilds, OpusAppVer.Opus71, 2388)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2379, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2388)]
         public SP SelectEmployeeByID2388()
         {
             SP _sp = new SP("SelectEmployeeByID", OpusAppVer.Opus71, 2379, "", OpusAppVer.Opus71, 2388);
@@ -146,7 +146,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers builds 2388 to 2433 and adds BudgetedHourlyRevenue.
         /// </summary>
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2388, OpusBuild.AllBuilds, OpusAppVer.Opus71, 2433)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2388, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2433)]
         public SP SelectEmployeeByID2433()
         {
             SP _sp = new SP("SelectEmployeeByID", OpusAppVer.Opus71, 2388, "", OpusAppVer.Opus71, 2433);
@@ -175,7 +175,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers builds 2433 to 2512 and adds IndependentPractitioner.
         /// </summary>
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2433, OpusBuild.AllBuilds, OpusAppVer.Opus71, 2512)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2433, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2512)]
         public SP SelectEmployeeByID2512()
         {
             SP _sp = new SP("SelectEmployeeByID", OpusAppVer.Opus71, 2433, "", OpusAppVer.Opus71, 2512);
@@ -206,7 +206,7 @@ namespace OPUS.DataAccess
         /// this method leaves no text behind in that member. The script itself is unchanged in
         /// style from the earlier versions; only the column list grows.
         /// </summary>
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2512, OpusBuild.AllBuilds, OpusAppVer.Opus71, 2724)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2512, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2724)]
         public SP SelectEmployeeByID2724()
         {
             SP _sp = new SP("SelectEmployeeByID", OpusAppVer.Opus71, 2512, "", OpusAppVer.Opus71, 2724);
@@ -236,7 +236,7 @@ namespace OPUS.DataAccess
         /// This version covers builds 2724 to 2990 and adds ConcurrentWebBookingsProvider and
         /// ConcurrentWebBookingsResource.
         /// </summary>
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2724, OpusBuild.AllBuilds, OpusAppVer.Opus71, 2990)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2724, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2990)]
         public SP SelectEmployeeByID2990()
         {
             SP _sp = new SP("SelectEmployeeByID", OpusAppVer.Opus71, 2724, "", OpusAppVer.Opus71, 2990);
@@ -267,7 +267,7 @@ namespace OPUS.DataAccess
         /// This version covers builds 2990 to 3085 and adds SfmAdmin after HasDNumber. Callers
         /// reading columns by position would see every later column shift.
         /// </summary>
-        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2990, OpusBuild.AllBuilds, OpusAppVer.Opus71, 3085)]
+        [OpusDB("SelectEmployeeByID", 490, OpusAppVer.Opus71, 2990, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3085)]
         public SP SelectEmployeeByID3085()
         {
             SP _sp = new SP("SelectEmployeeByID", OpusAppVer.Opus71, 2990, "", OpusAppVer.Opus71, 3085);
@@ -298,7 +298,7 @@ namespace OPUS.DataAccess
         /// This is the first tagged version of SelectEmployeeList, covering Opus60 builds 1252 to
         /// 1316. Its chain is separate from SelectEmployeeByID's, with its own identifier 520.
         /// </summary>
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1252, OpusBuild.AllBuilds, OpusAppVer.Opus60, 1316)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1252, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1316)]
         public SP SelectEmployeeList1316()
         {
             SP _sp = new SP("SelectEmployeeList", OpusAppVer.Opus60, 1252, "", OpusAppVer.Opus60, 1316);
@@ -335,7 +335,7 @@ namespace OPUS.DataAccess
         /// This version covers Opus60 builds 1316 to 1434 and adds Specialist and ServicePermission
         /// at the end of the list.
         /// </summary>
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1316, OpusBuild.AllBuilds, OpusAppVer.Opus60, 1434)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1316, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1434)]
         public SP SelectEmployeeList1434()
         {
             SP _sp = new SP("SelectEmployeeList", OpusAppVer.Opus60, 1316, "", OpusAppVer.Opus60, 1434);
@@ -363,7 +363,7 @@ namespace OPUS.DataAccess
         /// Build numbers alone are therefore not enough to order versions; the application version
         /// is part of each bound. This version adds Country.
         /// </summary>
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1434, OpusBuild.AllBuilds, OpusAppVer.Opus62, 1646)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus60, 1434, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1646)]
         public SP SelectEmployeeList1646()
         {
             SP _sp = new SP("SelectEmployeeList", OpusAppVer.Opus60, 1434, "", OpusAppVer.Opus62, 1646);
@@ -389,7 +389,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers Opus62 build 1646 to Opus70 build 1796 and adds OptionalEmployeeNo.
         /// </summary>
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus62, 1646, OpusBuild.AllBuilds, OpusAppVer.Opus70, 1796)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus62, 1646, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1796)]
         public SP SelectEmployeeList1796()
         {
             SP _sp = new SP("SelectEmployeeList", OpusAppVer.Opus62, 1646, "", OpusAppVer.Opus70, 1796);
@@ -415,7 +415,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version covers Opus70 builds 1796 to 1802 and adds EmailExtranet after ActorType.
         /// </summary>
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus70, 1796, OpusBuild.AllBuilds, OpusAppVer.Opus70, 1802)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus70, 1796, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1802)]
         public SP SelectEmployeeList1802()
         {
             SP _sp = new SP("SelectEmployeeList", OpusAppVer.Opus70, 1796, "", OpusAppVer.Opus70, 1802);

@@ -2,7 +2,6 @@ using System;
 using Microsoft.SqlServer.Management;
 using Microsoft.SqlServer.Management.Smo;
 using Microsoft.SqlServer.Management.Common;
-using OPUS.BusinessLogic.Main;
 using OPUS.Main;
 
 
@@ -10,7 +9,7 @@ namespace OPUS.DataAccess
 {
     partial class OpusSP
     {
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus70, 1802, OpusBuild.Opus0, OpusAppVer.Opus70, 1804)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus70, 1802, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1804)]
         public SP SelectEmployeeList1804()
         {
             // Every method in this class follows one pattern. The attribute and this constructor
@@ -59,7 +58,7 @@ namespace OPUS.DataAccess
             return SelectEmployeeList;
         }
 
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus70, 1804, OpusBuild.Opus0, OpusAppVer.Opus70, 1869)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus70, 1804, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1869)]
         public SP SelectEmployeeList1869()
         {
             // This picks up from Opus70 1804, the point where the previous script ends. Each
@@ -90,7 +89,7 @@ namespace OPUS.DataAccess
             return SelectEmployeeList;
         }
 
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus70, 1869, OpusBuild.Opus0, OpusAppVer.Opus71, 1858)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus70, 1869, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1858)]
         public SP SelectEmployeeList1858()
         {
             // This step crosses from Opus70 1869 to Opus71 1858, so the target build number is
@@ -121,7 +120,7 @@ namespace OPUS.DataAccess
             return SelectEmployeeList;
         }
 
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 1858, OpusBuild.Opus0, OpusAppVer.Opus71, 1870)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 1858, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1870)]
         public SP SelectEmployeeList1870()
         {
             // This script starts at Opus71 1858. It adds WorkPeriodNoBusiness to the select list,
@@ -157,7 +156,7 @@ namespace OPUS.DataAccess
         /// The number in this method name differs from the 2379 in the attribute and constructor.
         /// The attribute and constructor pairs are what define the step from 1870 to 2379.
         /// </summary>
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 1870, OpusBuild.Opus0, OpusAppVer.Opus71, 2379)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 1870, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2379)]
         public SP SelectEmployeeList2373()
         {
             // This script runs from Opus71 1870 to 2379. Its select list is the same as the 1870
@@ -187,7 +186,7 @@ namespace OPUS.DataAccess
             return SelectEmployeeList;
         }
 
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2379, OpusBuild.Opus0, OpusAppVer.Opus71, 2388)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2379, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2388)]
         public SP SelectEmployeeList2388()
         {
             // This script runs from 2379 to 2388 and adds the two EPrescription columns.
@@ -219,7 +218,7 @@ namespace OPUS.DataAccess
             return SelectEmployeeList;
         }
 
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2388, OpusBuild.Opus0, OpusAppVer.Opus71, 2433)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2388, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2433)]
         public SP SelectEmployeeList2433()
         {
             // This script runs from 2388 to 2433 and adds BudgetedHourlyRevenue.
@@ -249,7 +248,7 @@ namespace OPUS.DataAccess
             return SelectEmployeeList;
         }
 
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2433, OpusBuild.Opus0, OpusAppVer.Opus71, 2725)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2433, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2725)]
         public SP SelectEmployeeList2725()
         {
             // This script runs from 2433 to 2725 and adds IndependentPractitioner.
@@ -283,7 +282,7 @@ namespace OPUS.DataAccess
         /// This script continues from the 2995 script that appears further down the file. The chain
         /// follows the version pairs, not the order of the methods in the source.
         /// </summary>
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2995, OpusBuild.Opus0, OpusAppVer.Opus71, 3085)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2995, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3085)]
         public SP SelectEmployeeList3085()
         {
             // This script runs from Opus71 2995 to 3085. It adds the two ConcurrentWebBookings
@@ -323,7 +322,7 @@ namespace OPUS.DataAccess
         /// This script starts at 2725, where SelectEmployeeList2725 ends, and leads into the 3085
         /// script above.
         /// </summary>
-        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2725, OpusBuild.Opus0, OpusAppVer.Opus71, 2995)]
+        [OpusDB("SelectEmployeeList", 520, OpusAppVer.Opus71, 2725, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2995)]
         public SP SelectEmployeeList2995()
         {
             // This script runs from 2725 to 2995. It selects everything the 3085 script does
@@ -357,7 +356,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Insert Material Item
         /// </summary>
-        [OpusDB("InsertMaterialItem", 2179, OpusAppVer.Opus60, 1206, OpusBuild.Opus0, OpusAppVer.Opus60, 1320)]
+        [OpusDB("InsertMaterialItem", 2179, OpusAppVer.Opus60, 1206, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1320)]
         public SP InsertMaterialItem1320()
         {
             // This is the first InsertMaterialItem script, running from Opus60 1206 to 1320. The
@@ -421,7 +420,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Insert Material Item
         /// </summary>
-        [OpusDB("InsertMaterialItem", 2179, OpusAppVer.Opus60, 1320, OpusBuild.Opus0, OpusAppVer.Opus62, 1507)]
+        [OpusDB("InsertMaterialItem", 2179, OpusAppVer.Opus60, 1320, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1507)]
         public SP InsertMaterialItem()
         {
             // This script starts at Opus60 1320, where InsertMaterialItem1320 ends, and targets

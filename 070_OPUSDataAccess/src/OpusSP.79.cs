@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// both together, or the script will be applied to a different set of versions than it
         /// declares.
         /// </summary>
-        [OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus71, 2972, OpusBuild.Undefined, OpusAppVer.Opus71, 3059)]
+        [OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus71, 2972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3059)]
         public SP UpdateEnterprise3059()
         {
             SP sp = new SP("UpdateEnterprise", OpusAppVer.Opus71, 2972, "", OpusAppVer.Opus71, 3059);
@@ -149,7 +149,7 @@ namespace OPUS.DataAccess
         /// The attribute and the SP constructor below carry the same name and version range. Change
         /// both together.
         /// </summary>
-        [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus60, 1126, OpusBuild.Undefined, OpusAppVer.Opus62, 1500)]
+        [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus60, 1126, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP InsertEnterprise1500()
         {
             SP sp = new SP("InsertEnterprise", OpusAppVer.Opus60, 1126, "", OpusAppVer.Opus62, 1500);
@@ -267,7 +267,7 @@ namespace OPUS.DataAccess
         /// This range starts where InsertEnterprise1500 ends, so the two scripts do not overlap.
         /// Keep both the attribute and the constructor in step.
         /// </summary>
-        [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus62, 1500, OpusBuild.Undefined, OpusAppVer.Opus62, 1646)]
+        [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1646)]
         public SP InsertEnterprise1646()
         {
             SP sp = new SP("InsertEnterprise", OpusAppVer.Opus62, 1500, "", OpusAppVer.Opus62, 1646);
@@ -367,7 +367,7 @@ namespace OPUS.DataAccess
         /// This range starts where InsertEnterprise1646 ends. Keep both the attribute and the
         /// constructor in step.
         /// </summary>
-        [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus62, 1646, OpusBuild.Undefined, OpusAppVer.Opus70, 1743)]
+        [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus62, 1646, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1743)]
         public SP InsertEnterprise1743()
         {
             SP sp = new SP("InsertEnterprise", OpusAppVer.Opus62, 1646, "", OpusAppVer.Opus70, 1743);

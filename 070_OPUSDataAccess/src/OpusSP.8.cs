@@ -2,16 +2,10 @@ using System;
 using System.Data.SqlClient;
 using System.Security.Cryptography.X509Certificates;
 using OPUS.Main;
-using OPUS.Resources;
-using OPUS.Update;
 using Microsoft.SqlServer.Management.Smo;
 using System.Linq;
 using System.Windows.Forms;
-using OPUS.Settings;
-using OPUS.Booking;
 using BookingModel = OPUS.Booking.BookingModel;
-using OPUS.Backup;
-using OPUS.UtilityClasses.Mail;
 using System.Text;
 
 namespace OPUS.DataAccess
@@ -20,13 +14,13 @@ namespace OPUS.DataAccess
 	/// Supplies versioned stored-procedure scripts; each method returns an SP whose CommandLine
 	/// holds the full CREATE PROCEDURE text for one version range.
 	/// </summary>
-	internal class OpusSP
+	internal partial class OpusSP
 	{
         /// <summary>
         /// The attribute carries the procedure name and the version and build bounds this script
         /// applies to; they should match the values passed to the SP constructor below.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2187, OpusBuild.Build32767, OpusAppVer.Opus71, 2282)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2187, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2282)]
         public SP SearchFreeWorkPeriodsBELSAVEL2282()
         {
             // Name, version and build here must agree with the OpusDB attribute above, or the

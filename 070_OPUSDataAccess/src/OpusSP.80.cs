@@ -3,17 +3,16 @@ using OPUS.Main;
 
 namespace OPUS.DataAccess
 {
-  internal class OpusSP
+  internal partial class OpusSP
   {
 
-    private string _commandLine;
 
     /// <summary>
     /// The attribute and the SP constructor below carry the same from/to version pair (Opus70 build
     /// 1743 to Opus71 build 1972), so a change to one must be made in the other or the upgrade step
     /// and its tag disagree.
     /// </summary>
-    [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus70, 1743, OpusBuild.PermBuild, OpusAppVer.Opus71, 1972)]
+    [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus70, 1743, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1972)]
     public SP InsertEnterprise1972()
     {
       // The from build here is the to build of no other method in this class, while each later
@@ -134,7 +133,7 @@ namespace OPUS.DataAccess
     /// This version follows on from build 1972 and ends at 2254; the constructor below repeats the
     /// same pair.
     /// </summary>
-    [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus71, 1972, OpusBuild.PermBuild, OpusAppVer.Opus71, 2254)]
+    [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus71, 1972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2254)]
     public SP InsertEnterprise2254()
     {
       SP aSP = new SP("InsertEnterprise", OpusAppVer.Opus71, 1972, "", OpusAppVer.Opus71, 2254);
@@ -232,7 +231,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// This version follows on from build 2254 and ends at 2440.
     /// </summary>
-    [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus71, 2254, OpusBuild.PermBuild, OpusAppVer.Opus71, 2440)]
+    [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus71, 2254, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2440)]
     public SP InsertEnterprise2440()
     {
       SP aSP = new SP("InsertEnterprise", OpusAppVer.Opus71, 2254, "", OpusAppVer.Opus71, 2440);
@@ -332,7 +331,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// This version follows on from build 2440 and ends at 2972.
     /// </summary>
-    [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus71, 2440, OpusBuild.PermBuild, OpusAppVer.Opus71, 2972)]
+    [OpusDB("InsertEnterprise", 1570, OpusAppVer.Opus71, 2440, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2972)]
     public SP InsertEnterprise2972()
     {
       SP aSP = new SP("InsertEnterprise", OpusAppVer.Opus71, 2440, "", OpusAppVer.Opus71, 2972);

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
 		/// is changed, the other must change with it, or the script is tied to a different build
 		/// range than the one it is registered for.
 		/// </summary>
-		[OpusDB("UpdateBusiness",805,OpusAppVer.Opus62,1500,Main.OpusBuild.Latest,OpusAppVer.Opus62,1547)]
+		[OpusDB("UpdateBusiness",805,OpusAppVer.Opus62,1500,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1547)]
 		public SP UpdateBusiness1547()
 		{
 			SP sp = new SP("UpdateBusiness",OpusAppVer.Opus62,1500,"",OpusAppVer.Opus62,1547);
@@ -152,7 +152,7 @@ _commandLine += "     exec SelectBusinessByID @BusinessID\n";
 			return sp;
 		}
 
-		[OpusDB("InsertBusiness",800,OpusAppVer.Opus62,1547,Main.OpusBuild.Latest,OpusAppVer.Opus62,1563)]
+		[OpusDB("InsertBusiness",800,OpusAppVer.Opus62,1547,OPUS.Main.OpusBuild.General,OpusAppVer.Opus62,1563)]
 		public SP InsertBusiness1563()
 		{
 			SP sp = new SP("InsertBusiness",OpusAppVer.Opus62,1547,"",OpusAppVer.Opus62,1563);
@@ -272,7 +272,7 @@ _commandLine += "Exec SelectBusinessByID @ActorID\n";
 			return sp;
 		}
 
-		[OpusDB("InsertBusiness",800,OpusAppVer.Opus62,1563,Main.OpusBuild.Latest,OpusAppVer.Opus70,1743)]
+		[OpusDB("InsertBusiness",800,OpusAppVer.Opus62,1563,OPUS.Main.OpusBuild.General,OpusAppVer.Opus70,1743)]
 		public SP InsertBusiness1743()
 		{
 			SP sp = new SP("InsertBusiness",OpusAppVer.Opus62,1563,"",OpusAppVer.Opus70,1743);

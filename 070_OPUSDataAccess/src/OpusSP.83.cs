@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// under Opus71. The next version's start must equal this version's end so the upgrade
         /// finds exactly one match per build.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus70, 1743, OPUS.Main.OpusBuild.ZZZZZ, OpusAppVer.Opus71, 1833)] 
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus70, 1743, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1833)] 
         public SP InsertBusiness1833()
         {
             SP sp = new SP("InsertBusiness", OpusAppVer.Opus70, 1743, "", OpusAppVer.Opus71, 1833);
@@ -158,7 +158,7 @@ namespace OPUS.DataAccess
         /// This version covers Opus71 builds 1833 to 1972. It adds EmailExtraNet to MainActor and
         /// otherwise repeats the previous script.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 1833, OPUS.Main.OpusBuild.ZZZZZ, OpusAppVer.Opus71, 1972)] 
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 1833, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1972)] 
         public SP InsertBusiness1972()
         {
             SP sp = new SP("InsertBusiness", OpusAppVer.Opus70, 1743, "", OpusAppVer.Opus71, 1972);
@@ -275,7 +275,7 @@ namespace OPUS.DataAccess
         /// This version covers Opus71 builds 1972 to 2045. It widens Initials to six characters and
         /// stores PatDoNotDealWithHygInc in EconomySettingActor.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 1972, OPUS.Main.OpusBuild.ZZZZZ, OpusAppVer.Opus71, 2045)] 
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 1972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2045)] 
         public SP InsertBusiness2045()
         {
             // The version range given here matches the attribute above, Opus71 build 1972 to build

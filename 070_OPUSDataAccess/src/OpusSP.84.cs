@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         //***********************************************************************************************
 
 
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2254, OpusBuild.no_restrictions, OpusAppVer.Opus71, 2288)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2254, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2288)]
         public SP InsertBusiness2288()
         {
             // This entry covers InsertBusiness from build 2254 up to build 2288 of Opus71. The
@@ -170,7 +170,7 @@ namespace OPUS.DataAccess
         /// and runs to 2354. The "from" build of each entry must equal the "to" build of the one
         /// before it, so no gap or overlap appears.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2288, OpusBuild.no_restrictions, OpusAppVer.Opus71, 2354)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2288, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2354)]
         public SP InsertBusiness2354()
         {
             // The version range given here repeats the one in the attribute above and has to be
@@ -296,7 +296,7 @@ namespace OPUS.DataAccess
         /// This entry continues the chain from 2354 to 2389, and its start must equal the end of
         /// the previous entry.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2354, OpusBuild.no_restrictions, OpusAppVer.Opus71, 2389)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2354, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2389)]
         public SP InsertBusiness2389()
         {
             // The constructor range repeats the attribute's 2354 to 2389 range.

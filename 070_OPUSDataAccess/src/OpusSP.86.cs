@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
 		/// they must be changed together so the installer matches this script to the right schema
 		/// range.
 		/// </summary>
-		[OpusDB("UpdateBusiness", 805, OpusAppVer.Opus70, 1743, OpusBuild.MaxBuild, OpusAppVer.Opus71, 1833)]
+		[OpusDB("UpdateBusiness", 805, OpusAppVer.Opus70, 1743, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1833)]
 		public SP UpdateBusiness1833()
 		{
 			SP l_return = new SP("UpdateBusiness", OpusAppVer.Opus70, 1743, "", OpusAppVer.Opus71, 1833);
@@ -173,7 +173,7 @@ namespace OPUS.DataAccess
 
 		#region Version 7.1.1833.32767
 
-		[OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 1833, OpusBuild.MaxBuild, OpusAppVer.Opus71, 1972)]
+		[OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 1833, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1972)]
 		public SP UpdateBusiness1972()
 		{
 			SP l_return = new SP("UpdateBusiness", OpusAppVer.Opus71, 1833, "", OpusAppVer.Opus71, 1972);
@@ -317,7 +317,7 @@ namespace OPUS.DataAccess
 
 		#region Version 6.2.1547.32767
 
-		[OpusDB("UpdateBusiness", 805, OpusAppVer.Opus62, 1547, OpusBuild.MaxBuild, OpusAppVer.Opus62, 1563)]
+		[OpusDB("UpdateBusiness", 805, OpusAppVer.Opus62, 1547, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1563)]
 		public SP UpdateBusiness1563()
 		{
 			SP l_return = new SP("UpdateBusiness", OpusAppVer.Opus62, 1547, "", OpusAppVer.Opus62, 1563);

@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
         /// and version arguments the OpusDB attribute takes. The values match the ones passed to
         /// the SP constructor below.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus62, 1563, OPUS.Main.OpusBuild.MAX, OpusAppVer.Opus70, 1743)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus62, 1563, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1743)]
         public SP UpdateBusiness1743()
         {
             // The script is accumulated in the shared _commandLine field, so two builders must not
@@ -185,7 +185,7 @@ namespace OPUS.DataAccess
 
 
         #region SP342
-        [OpusDB("GetBusinessWithEcoSettings", 1535,  OpusAppVer.Opus62, 1547, OPUS.Main.OpusBuild.MAX, OpusAppVer.Opus62, 1563)]
+        [OpusDB("GetBusinessWithEcoSettings", 1535,  OpusAppVer.Opus62, 1547, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1563)]
         public SP GetBusinessWithEcoSettings1563()
         {
             SP SP = new SP("GetBusinessWithEcoSettings", OpusAppVer.Opus62, 1547, BelreVik.Kylix.DB.OpusDBconfigClass.OPUSpath, OpusAppVer.Opus62, 1563);
@@ -244,7 +244,7 @@ namespace OPUS.DataAccess
 
 
         #region OLD SPs
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 1313, OPUS.Main.OpusBuild.MAX, OpusAppVer.Opus62, 1500)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus60, 1313, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP UpdateBusiness1500()
         {
             SP SP = new SP("UpdateBusiness", OpusAppVer.Opus60, 1313, BelreVik.Kylix.DB.OpusDBconfigClass.OPUSpath, OpusAppVer.Opus62, 1500);

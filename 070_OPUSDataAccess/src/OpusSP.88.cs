@@ -8,7 +8,6 @@ namespace OPUS.DataAccess
     using Main;
 
 	using DataAccess;
-    using OPUS.Utils.Core;
 
     //=============================================================================	
 	//
@@ -18,10 +17,9 @@ namespace OPUS.DataAccess
 	//
 	//=============================================================================
 
-    internal class OpusSP
+    internal partial class OpusSP
     {
 
-       private string _commandLine;
 
 
 
@@ -30,13 +28,13 @@ namespace OPUS.DataAccess
        /// they must be kept in step. This version ends at 2045, where UpdateBusiness2084 takes
        /// over.
        /// </summary>
-       [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 1972, OpusBuild.ENDBUILD, OpusAppVer.Opus71, 2045)]
+       [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 1972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2045)]
        public SP UpdateBusiness2045()
         {
             // These arguments repeat the version range from the attribute above. Change both
             // together, or the generated script will be registered under a range that does not
             // match.
-            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 1972, "", OpusBuild.ENDBUILD, OpusAppVer.Opus71, 2045);
+            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 1972, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2045);
             // The field is shared by every generator method in this class, so it is cleared first;
             // otherwise text left over from another method's procedure would be prefixed to this
             // one.
@@ -198,11 +196,11 @@ namespace OPUS.DataAccess
        /// This version begins at 2084, where UpdateBusiness2045 ends. It adds the
        /// NorwegianRegisteredCompany parameter and writes it to BusinessActor.
        /// </summary>
-       [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2045, OpusBuild.ENDBUILD, OpusAppVer.Opus71, 2084)]
+       [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2045, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2084)]
        public SP UpdateBusiness2084()
         {
             // These arguments must match the attribute above, as in UpdateBusiness2045.
-            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 2045, "", OpusBuild.ENDBUILD, OpusAppVer.Opus71, 2084);
+            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 2045, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2084);
             _commandLine = "";
             _commandLine += "CREATE PROCEDURE dbo.UpdateBusiness\n";
             _commandLine += "(\n";

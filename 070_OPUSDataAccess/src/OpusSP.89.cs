@@ -12,10 +12,10 @@ namespace OPUS.DataAccess
         /// Registers this script for versions 2084 up to 2203; the next method takes over from
         /// 2203, so a version falls under only one of the two.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2084, OpusBuild.All, OpusAppVer.Opus71, 2203)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2084, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2203)]
         public SP UpdateBusiness2203()
         {
-            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 2084, "", OpusBuild.All, OpusAppVer.Opus71, 2203);
+            SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 2084, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2203);
             // _commandLine is a shared field, so it is reset here before the script is built up
             // from scratch.
             _commandLine = "";
@@ -175,7 +175,7 @@ namespace OPUS.DataAccess
         /// Registers this script for versions 2203 up to 2254. It takes over from
         /// UpdateBusiness2203 when the database reaches 2203.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2203, OpusBuild.All, OpusAppVer.Opus71, 2254)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2203, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2254)]
         public SP UpdateBusiness2254()
         {
             SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 2203, "", OpusAppVer.Opus71, 2254);

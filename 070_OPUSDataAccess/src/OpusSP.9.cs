@@ -6,7 +6,7 @@ namespace OPUS.DataAccess
 	/// <summary>
 	/// Stored Procedures
 	/// </summary>
-	internal class OpusSP
+	internal partial class OpusSP
 	{
 		#region Stored Procedures for current version
 
@@ -18,7 +18,7 @@ namespace OPUS.DataAccess
 		/// ends in the same build number as the last constructor argument, which keeps each
 		/// versioned definition of this procedure as its own member of the class.
 		/// </summary>
-		[OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2282, OPUS.Main.OpusBuild._Released, OpusAppVer.Opus71, 2308)]
+		[OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2282, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2308)]
 		public SP SearchFreeWorkPeriodsBELSAVEL2308()
 		{
 			return new SP("SearchFreeWorkPeriodsBELSAVEL", 

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// This version defines UpdateBusiness for builds 2254 up to 2288. The method below takes
         /// over from 2288, so the two ranges meet at 2288 and must not overlap.
         /// </summary>
-        [OpusDB("UpdateBusiness",805,OpusAppVer.Opus71,2254,OpusBuild.Latest,OpusAppVer.Opus71,2288)]
+        [OpusDB("UpdateBusiness",805,OpusAppVer.Opus71,2254,OPUS.Main.OpusBuild.General,OpusAppVer.Opus71,2288)]
         public SP UpdateBusiness2288()
         {
             // The version numbers passed here repeat the attribute's range. If one range is
@@ -179,7 +179,7 @@ _commandLine += "     exec SelectBusinessByID @BusinessID\n";
         /// This version takes over from build 2288, where the method above stops, and runs up to
         /// 2354. It differs only in adding UseEKelaWarnings.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2288, OpusBuild.Latest, OpusAppVer.Opus71, 2354)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2288, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2354)]
         public SP UpdateBusiness2354()
         {
             SP oSP = new SP("UpdateBusiness", OpusAppVer.Opus71, 2288

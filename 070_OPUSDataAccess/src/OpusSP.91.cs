@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
 	{
 /***********BUSINESS MANAGER******************************/
 
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2354, OpusBuild.MAX, OpusAppVer.Opus71, 2389)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2354, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2389)]
         public DataAccess.SP UpdateBusiness2389()
         {
             // This version covers builds 2354 up to 2389 of Opus71, and the next method picks up
@@ -188,7 +188,7 @@ namespace OPUS.DataAccess
         /// This version follows the previous one from build 2389 up to 2418. Its only change is the
         /// ChildAllowance parameter and column.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2389, OpusBuild.MAX, OpusAppVer.Opus71, 2418)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2389, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2418)]
         public DataAccess.SP UpdateBusiness2418()
         {
             SP sp = new SP("UpdateBusiness", OpusAppVer.Opus71, 2389, "", OpusAppVer.Opus71, 2418);

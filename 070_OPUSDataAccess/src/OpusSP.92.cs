@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// below. The next method starts at 2440, where this one ends, so the two scripts form a
         /// chain.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2418, OpusBuild.ALL, OpusAppVer.Opus71, 2440)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2418, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2440)]
         public SP UpdateBusiness2440()
         {
             SP _ob = new SP("UpdateBusiness", OpusAppVer.Opus71, 2418, ""
@@ -184,7 +184,7 @@ namespace OPUS.DataAccess
         /// @ExportInvoiceDate 
         /// @RollbackFeesForCredicare
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2440, OpusBuild.ALL, OpusAppVer.Opus71, 2447)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2440, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2447)]
         public SP UpdateBusiness2447()
         {
             // These versions must agree with the OpusDB attribute on this method.

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// The version range runs from 2447 to 2608, and the next script starts at 2608. Keep these
         /// ranges contiguous so that every build maps to exactly one script for UpdateBusiness.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2447, OpusBuild.Max, OpusAppVer.Opus71, 2608)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2447, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2608)]
         public SP UpdateBusiness2608()
         {
 
@@ -201,7 +201,7 @@ namespace OPUS.DataAccess
         /// The range starts at 2608, where UpdateBusiness2608 ends, and it replaces that script
         /// from there on.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2608, OpusBuild.Max, OpusAppVer.Opus71, 2700)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2608, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2700)]
         public SP UpdateBusiness2700()
         {
             // The start and end versions must match the OpusDB attribute above.

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
 		/// The attribute and the constructor below carry the same version pair, 2700 to 2747. Keep
 		/// both in step when this script is copied for a later version.
 		/// </summary>
-		[OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus71, (short)2700, Main.OpusBuild.Unknown, OpusAppVer.Opus71, (short)2747)]
+		[OpusDB("UpdateBusiness", (short)805, OpusAppVer.Opus71, (short)2700, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2747)]
 		public SP UpdateBusiness2747()
 		{
 			// The first version pair is the starting point and the second is where this script

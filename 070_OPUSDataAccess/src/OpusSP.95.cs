@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// Opus71. The SP constructor below repeats the same name and bounds, so change both
         /// together or the upgrade tool will get a range that does not match the script.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2972, OpusBuild.QA, OpusAppVer.Opus71, 2984)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2984)]
         public SP UpdateBusiness2984()
         {
             // The SP object is what goes back to the upgrade tool. It carries the name and version
@@ -203,7 +203,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2984, OpusBuild.QA, OpusAppVer.Opus71, 2998)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 2984, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2998)]
         public SP UpdateBusiness2998()
         {
             // The bounds here must match the attribute above, just as in the previous method.

@@ -1,7 +1,5 @@
 using System;
 using OPUS.Main;
-using OPUS.BusinessLogic.Base;
-using OPUS.BusinessLogic.BE;
 
 namespace OPUS.DataAccess
 {
@@ -15,7 +13,7 @@ namespace OPUS.DataAccess
         /// </summary>
         [OpusDB("UpdateBusiness", 805,
             OpusAppVer.Opus71, 2998,
-            OpusBuild.Unspecified, OpusAppVer.Opus71, 3059)]
+            OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3059)]
         public SP UpdateBusiness3059()
         {
             SP ospSP;
@@ -214,7 +212,7 @@ namespace OPUS.DataAccess
         /// 3083. The two ranges must meet without overlapping so that exactly one definition
         /// applies to each build.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 3059, OpusBuild.Unspecified, OpusAppVer.Opus71, 3083)]
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 3059, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3083)]
         public SP UpdateBusiness3083()
         {
             string sqlCreate;

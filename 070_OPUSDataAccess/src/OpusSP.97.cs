@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
         /// attribute's version range matches the one passed to the SP constructor below, so change
         /// both together when adding a newer script.
         /// </summary>
-        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 3083, OpusBuild.Max,
+        [OpusDB("UpdateBusiness", 805, OpusAppVer.Opus71, 3083, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus71, 3084)]
         public SP UpdateBusiness3084()
         {
@@ -185,7 +185,7 @@ ELSE
         /// Creation script for InsertEmployeeResource. It adds one row linking an employee to a
         /// resource.
         /// </summary>
-        [OpusDB("InsertEmployeeResource", 2140, OpusAppVer.Opus60, 0, OpusBuild.Max,
+        [OpusDB("InsertEmployeeResource", 2140, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1617)]
         public SP InsertEmployeeResource1617()
         {
@@ -219,7 +219,7 @@ ELSE
         /// First version of SelectEmployeeResourceByEmployeeID, for Opus60 build 0 up to Opus62
         /// build 1617. It returns the links in no defined order.
         /// </summary>
-        [OpusDB("SelectEmployeeResourceByEmployeeID", 2090, OpusAppVer.Opus60, 0, OpusBuild.Max,
+        [OpusDB("SelectEmployeeResourceByEmployeeID", 2090, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1617)]
         public SP SelectEmployeeResourceByEmployeeID1617()
         {
@@ -258,7 +258,7 @@ ELSE
         /// sorts by it. Its starting build equals the previous script's ending build, so together
         /// the two cover one unbroken range.
         /// </summary>
-        [OpusDB("SelectEmployeeResourceByEmployeeID", 2090, OpusAppVer.Opus62, 1617, OpusBuild.Max,
+        [OpusDB("SelectEmployeeResourceByEmployeeID", 2090, OpusAppVer.Opus62, 1617, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus70, 1792)]
         public SP SelectEmployeeResourceByEmployeeID1792()
         {
@@ -294,7 +294,7 @@ ELSE
         /// employee as a MainActor row and an EmployeeActor row, plus an optional Address row and
         /// one Phone row for each phone number that was given.
         /// </summary>
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1434, OpusBuild.Max,
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1434, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1500)]
         public SP InsertEmployee1500()
         {
@@ -410,7 +410,7 @@ ELSE
         /// Second InsertEmployee script, Opus62 build 1500 up to build 1646. It starts where the
         /// previous one ends.
         /// </summary>
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus62, 1500, OpusBuild.Max,
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General,
             OpusAppVer.Opus62, 1646)]
         public SP InsertEmployee1646()
         {

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// attribute and the SP constructor carry the same from and to version pairs, so change
         /// them together. This step moves from Opus62/1646 to Opus70/1795.
         /// </summary>
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus62, 1646, OpusBuild.Opus7118, OpusAppVer.Opus70, 1795)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus62, 1646, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1795)]
         public SP InsertEmployee1795()
         {
 
@@ -121,7 +121,7 @@ namespace OPUS.DataAccess
             return DBSP;
         }
 
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus70, 1795, OpusBuild.Opus7118, OpusAppVer.Opus70, 1802)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus70, 1795, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1802)]
         public SP InsertEmployee1802()
         {
 
@@ -219,7 +219,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus70, 1802, OpusBuild.Opus7118, OpusAppVer.Opus70, 1869)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus70, 1802, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1869)]
         public SP InsertEmployee1869()
         {
 
@@ -325,7 +325,7 @@ namespace OPUS.DataAccess
         /// previous step; only the version pair changes. A step is identified by its app version
         /// together with its number, so 1856 under Opus71 follows 1869 under Opus70.
         /// </summary>
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus70, 1869, OpusBuild.Opus7118, OpusAppVer.Opus71, 1856)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus70, 1869, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1856)]
         public SP InsertEmployee1856()
         {
 
@@ -416,7 +416,7 @@ namespace OPUS.DataAccess
             return DBSP;
         }
 
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus71, 1856, OpusBuild.Opus7118, OpusAppVer.Opus71, 1870)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus71, 1856, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1870)]
         public SP InsertEmployee1870()
         {
 

@@ -1,6 +1,5 @@
 using System;
 
-using OPUS.UtilityFunctions;
 using OPUS.Main;
 
 
@@ -8,7 +7,7 @@ namespace OPUS.DataAccess
 {
     internal partial class OpusSP
     {
-        [OpusDBAttribute("InsertEmployee", 170, OpusAppVer.Opus71, 1870, OpusBuild.OpusLatest, OpusAppVer.Opus71, 2090)]
+        [OpusDBAttribute("InsertEmployee", 170, OpusAppVer.Opus71, 1870, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2090)]
         public SP InsertEmployee2090()
         {
             SP e = new SP("InsertEmployee", OpusAppVer.Opus71, 1870, "", OpusAppVer.Opus71, 2090);
@@ -96,7 +95,7 @@ namespace OPUS.DataAccess
             return e;
         }
 
-        [OpusDBAttribute("InsertEmployee", 170, OpusAppVer.Opus71, 2090, OpusBuild.OpusLatest, OpusAppVer.Opus71, 2379)]
+        [OpusDBAttribute("InsertEmployee", 170, OpusAppVer.Opus71, 2090, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2379)]
         public SP InsertEmployee2379()
         {
             SP e = new SP("InsertEmployee", OpusAppVer.Opus71, 2090, "", OpusAppVer.Opus71, 2379);
@@ -183,7 +182,7 @@ namespace OPUS.DataAccess
 
             return e;
         }
-        [OpusDBAttribute("InsertEmployee", 170, OpusAppVer.Opus71, 2379, OpusBuild.OpusLatest, OpusAppVer.Opus71, 2388)]
+        [OpusDBAttribute("InsertEmployee", 170, OpusAppVer.Opus71, 2379, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2388)]
         public SP InsertEmployee2388()
         {
             SP e = new SP("InsertEmployee", OpusAppVer.Opus71, 2379, "", OpusAppVer.Opus71, 2388);
@@ -272,7 +271,7 @@ namespace OPUS.DataAccess
 
             return e;
         }
-        [OpusDBAttribute("InsertEmployee", 170, OpusAppVer.Opus71, 2388, OpusBuild.OpusLatest, OpusAppVer.Opus71, 2397)]
+        [OpusDBAttribute("InsertEmployee", 170, OpusAppVer.Opus71, 2388, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2397)]
         public SP InsertEmployee2397()
         {
             SP e = new SP("InsertEmployee", OpusAppVer.Opus71, 2388, "", OpusAppVer.Opus71, 2397);

@@ -18,7 +18,7 @@ namespace OPUS.DataAccess
         /// The attribute and the SP constructor repeat the same name and version range, 0 up to
         /// 2977 under Opus71, so a change to one has to be copied to the other.
         /// </summary>
-        [OpusDB("SelectCustomerByCustomerNo", 2471, OpusAppVer.Opus60, 0, OpusBuild.Latest, OpusAppVer.Opus71, 2977)]
+        [OpusDB("SelectCustomerByCustomerNo", 2471, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2977)]
         public SP SelectCustomerByCustomerNo2977()
         {
             // The fourth argument is an empty string here and in every method of this class.
@@ -42,7 +42,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertlnkBookingNotification", 2027, OpusAppVer.Opus60, 0, OpusBuild.Latest, OpusAppVer.Opus62, 1506)]
+        [OpusDB("InsertlnkBookingNotification", 2027, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1506)]
         public SP InsertBookingNotification1506()
         {
             SP sp = new SP("InsertlnkBookingNotification", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1506);
@@ -72,7 +72,7 @@ namespace OPUS.DataAccess
         /// 1150 to 1195. The end of each range is the start of the next, so changing a boundary
         /// means changing the neighbouring method too.
         /// </summary>
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 0, OpusBuild.Latest, OpusAppVer.Opus60, 1112)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1112)]
         public SP InsertEmployee1112()
         {
             SP sp = new SP("InsertEmployee", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1112);
@@ -177,7 +177,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1112, OpusBuild.Latest, OpusAppVer.Opus60, 1150)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1112, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1150)]
         public SP InsertEmployee1150()
         {
             SP sp = new SP("InsertEmployee", OpusAppVer.Opus60, 1112, "", OpusAppVer.Opus60, 1150);
@@ -263,7 +263,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1150, OpusBuild.Latest, OpusAppVer.Opus60, 1195)]
+        [OpusDB("InsertEmployee", 170, OpusAppVer.Opus60, 1150, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1195)]
         public SP InsertEmployee1195()
         {
             SP sp = new SP("InsertEmployee", OpusAppVer.Opus60, 1150, "", OpusAppVer.Opus60, 1195);
@@ -349,7 +349,7 @@ namespace OPUS.DataAccess
             return sp;
         }
 
-        [OpusDB("InsertUseOfMedicament", 224, OpusAppVer.Opus60, 0, OpusBuild.Latest, OpusAppVer.Opus60, 1239)]
+        [OpusDB("InsertUseOfMedicament", 224, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1239)]
         public SP InsertUseOfMedicament1239()
         {
             SP sp = new SP("InsertUseOfMedicament", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1239);
@@ -381,7 +381,7 @@ namespace OPUS.DataAccess
         /// This definition covers Opus60 builds 1090 to 1105 only. One patient is written as a
         /// MainActor row, a CustomerActor row and a PatientActor row, all sharing the same ActorID.
         /// </summary>
-        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1090, OpusBuild.Latest, OpusAppVer.Opus60, 1105)]
+        [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1090, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1105)]
         public SP InsertPatient1105()
         {
             SP sp = new SP("InsertPatient", OpusAppVer.Opus60, 1090, "", OpusAppVer.Opus60, 1105);

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// The name and the two version pairs in this attribute repeat those given to the SP
         /// constructor below, so a change to one should be made to both.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2148, OpusBuild.Zero, OpusAppVer.Opus71, 2149)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2148, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2149)]
         public SP SearchFreeWorkPeriodsBELSAVEL2149()
         {
             return new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, 2148, "Stored procdure used by the internet timebook to retrieve free timeslots", OpusAppVer.Opus71, 2149)

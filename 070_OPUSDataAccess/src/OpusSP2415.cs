@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// The attribute and the SP constructor repeat the same name and version values and should
         /// be kept in step when either is edited.
         /// </summary>
-        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2310, OpusBuild._None, OpusAppVer.Opus71, 2415)]
+        [OpusDB("SearchFreeWorkPeriodsBELSAVEL", 6501, OpusAppVer.Opus71, 2310, OPUS.Main.OpusBuild.None, OpusAppVer.Opus71, 2415)]
         public SP SearchFreeWorkPeriodsBELSAVEL2415()
         {
             return new SP("SearchFreeWorkPeriodsBELSAVEL", OpusAppVer.Opus71, 2310, "Stored procdure used by the internet timebook to retrieve free timeslots", OpusAppVer.Opus71, 2415)

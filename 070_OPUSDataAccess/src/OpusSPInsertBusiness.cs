@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// takes over at 3059, so each range must begin where the previous one ends. The upgrader
         /// relies on that chain to apply the versions in order.
         /// </summary>
-        [OpusDB("InsertBusiness", (short)800, OpusAppVer.Opus71, (short) 2998, OpusBuild.All, OpusAppVer.Opus71, (short) 3059)]
+        [OpusDB("InsertBusiness", (short)800, OpusAppVer.Opus71, (short) 2998, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 3059)]
         public SP InsertBusiness3059()
         {
             // The version range given to SP repeats the attribute's range. When the procedure is
@@ -184,7 +184,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Covers builds 3059 to 3083. It continues the chain from InsertBusiness3059.
         /// </summary>
-        [OpusDB("InsertBusiness", (short)800, OpusAppVer.Opus71, (short) 3059, OpusBuild.All, OpusAppVer.Opus71, (short) 3083)]
+        [OpusDB("InsertBusiness", (short)800, OpusAppVer.Opus71, (short) 3059, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 3083)]
         public SP InsertBusiness3083()
         {            
              // Like the attribute, this range must stay in line with the one above.
@@ -327,7 +327,7 @@ Exec SelectBusinessByID @ActorID
         /// <summary>
         /// Covers builds 3083 to 3084 and continues the chain from InsertBusiness3083.
         /// </summary>
-        [OpusDB("InsertBusiness", (short)800, OpusAppVer.Opus71, (short) 3083, OpusBuild.All, OpusAppVer.Opus71, (short) 3084)]
+        [OpusDB("InsertBusiness", (short)800, OpusAppVer.Opus71, (short) 3083, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short) 3084)]
         public SP InsertBusiness3084()
         {            
              // Like the attribute, this range must stay in line with the one above.

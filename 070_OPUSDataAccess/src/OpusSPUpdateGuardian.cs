@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// Applies from Opus60 build 1060 up to Opus62 build 1500, where UpdateGuardian1687 takes
         /// over, so the two build ranges meet without a gap.
         /// </summary>
-        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus60, 1060, OpusBuild.MAX_BUILD, OpusAppVer.Opus62, 1500)]
+        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus60, 1060, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public SP UpdateGuardian1500()
         {
             // The SP build range must match the attribute above so that this script is chosen for
@@ -186,7 +186,7 @@ namespace OPUS.DataAccess
         /// Covers Opus62 builds 1500 to 1687. From here the four phone numbers are written as
         /// columns on MainActor and the Phone table is no longer touched by this procedure.
         /// </summary>
-        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus62, 1500, OpusBuild.MAX_BUILD, OpusAppVer.Opus62, 1687)]
+        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1687)]
         public SP UpdateGuardian1687()
         {
             SP sp = new SP("UpdateGuardian", OpusAppVer.Opus62, 1500, "", OpusAppVer.Opus62, 1687);
@@ -260,7 +260,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region UpdateGuardian2445()
-        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus62, 1687, OpusBuild.MAX_BUILD, OpusAppVer.Opus71, 2445)]
+        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus62, 1687, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2445)]
         public SP UpdateGuardian2445()
         {
             SP sp = new SP("UpdateGuardian", OpusAppVer.Opus62, 1687, "", OpusAppVer.Opus71, 2445);
@@ -346,7 +346,7 @@ namespace OPUS.DataAccess
         /// Covers Opus71 builds 2445 to 2460 and adds the guardian access settings to the link
         /// table.
         /// </summary>
-        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus71, 2445, OpusBuild.MAX_BUILD, OpusAppVer.Opus71, 2460)]
+        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus71, 2445, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2460)]
         public SP UpdateGuardian2460()
         {
             SP sp = new SP("UpdateGuardian", OpusAppVer.Opus71, 2445, "", OpusAppVer.Opus71, 2460);
@@ -431,7 +431,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Covers Opus71 builds 2460 to 2555 and adds the text-message option to the guardian link.
         /// </summary>
-        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus71, 2460, OpusBuild.MAX_BUILD, OpusAppVer.Opus71, 2555)]
+        [OpusDB("UpdateGuardian", 5701, OpusAppVer.Opus71, 2460, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2555)]
         public SP UpdateGuardian2555()
         {
             SP sp = new SP("UpdateGuardian", OpusAppVer.Opus71, 2460, "", OpusAppVer.Opus71, 2555);

@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
 {
 	internal partial class OpusSP
 	{
-		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus71, 1852, OpusBuild.Latest, OpusAppVer.Opus71, 2745)]
+		[OpusDB("SelectGhostBookingDynamic", 2630, OpusAppVer.Opus71, 1852, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2745)]
 		public SP SelectGhostBookingDynamic2745()
 		{
 			// The version numbers match the attribute on this method and mark the build range this

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
 		/// The name, version and number here repeat the values passed to the SP constructor below,
 		/// so change both together.
 		/// </summary>
-		[OpusDB("SelectBookingModelDynamic", 1980, OpusAppVer.Opus71, 2120, OpusBuild.Unavailable)]
+		[OpusDB("SelectBookingModelDynamic", 1980, OpusAppVer.Opus71, 2120, OPUS.Main.OpusBuild.General)]
 		public SP SelectBookingModelDynamic()
 		{
 			SP selectBookingModelDynamic = new SP("SelectBookingModelDynamic", OpusAppVer.Opus71, 2120, "");
@@ -75,7 +75,7 @@ namespace OPUS.DataAccess
 
 
 		#region ---------- SelectBookingModelDynamicByID ------------
-		[OpusDB("SelectBookingModelDynamicByID", 1990, OpusAppVer.Opus60, 0, OpusBuild.Unavailable)]
+		[OpusDB("SelectBookingModelDynamicByID", 1990, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP SelectBookingModelDynamicByID()
 		{
 			SP selectBookingModelDynamicByID = new SP("SelectBookingModelDynamicByID", OpusAppVer.Opus60, 0, "");
@@ -130,7 +130,7 @@ namespace OPUS.DataAccess
 
 
 		#region ---------- InsertBookingModel ------------
-		[OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2973, OpusBuild.Unavailable)]
+		[OpusDB("InsertBookingModel", 2000, OpusAppVer.Opus71, 2973, OPUS.Main.OpusBuild.General)]
 		public SP InsertBookingModel()
 		{
 			SP insertBookingModel = new SP("InsertBookingModel", OpusAppVer.Opus71, 2973, "");
@@ -208,7 +208,7 @@ namespace OPUS.DataAccess
 
 
 		#region ---------- UpdateBookingModel ------------
-		[OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2973, OpusBuild.Unavailable)]
+		[OpusDB("UpdateBookingModel", 2010, OpusAppVer.Opus71, 2973, OPUS.Main.OpusBuild.General)]
 		public SP UpdateBookingModel()
 		{
 			SP updateBookingModel = new SP("UpdateBookingModel", OpusAppVer.Opus71, 2973, "");
@@ -279,7 +279,7 @@ namespace OPUS.DataAccess
 
 
 		#region ---------- DeleteBookingModel ------------
-		[OpusDB("DeleteBookingModel", 2020, OpusAppVer.Opus60, 0, OpusBuild.Unavailable)]
+		[OpusDB("DeleteBookingModel", 2020, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP DeleteBookingModel()
 		{
 			SP deleteBookingModel = new SP("DeleteBookingModel", OpusAppVer.Opus60, 0, "");
@@ -316,7 +316,7 @@ namespace OPUS.DataAccess
 
 
 		#region ---------- InsertAppointmentNotificationBatch ------------
-		[OpusDB("InsertAppointmentNotificationBatch", 2025, OpusAppVer.Opus60, 0, OpusBuild.Unavailable)]
+		[OpusDB("InsertAppointmentNotificationBatch", 2025, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP InsertAppointmentNotificationBatch()
 		{
 			SP insertAppointmentNotificationBatch = new SP("InsertAppointmentNotificationBatch", OpusAppVer.Opus60, 0, "");
@@ -364,7 +364,7 @@ namespace OPUS.DataAccess
 
 
 		#region ---------- UpdateAppointmentNotificationBatch ------------
-		[OpusDB("UpdateAppointmentNotificationBatch", 2026, OpusAppVer.Opus60, 0, OpusBuild.Unavailable)]
+		[OpusDB("UpdateAppointmentNotificationBatch", 2026, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP UpdateAppointmentNotificationBatch()
 		{
 			SP updateAppointmentNotificationBatch = new SP("UpdateAppointmentNotificationBatch", OpusAppVer.Opus60, 0, "");
@@ -401,7 +401,7 @@ namespace OPUS.DataAccess
 
 
         #region ---------- InsertlnkBookingNotification ------------
-        [OpusDB("InsertlnkBookingNotification", 2027, OpusAppVer.Opus62, 1506, OpusBuild.Unavailable)]
+        [OpusDB("InsertlnkBookingNotification", 2027, OpusAppVer.Opus62, 1506, OPUS.Main.OpusBuild.General)]
         public SP InsertBookingNotification()
         {
             SP insertlnkBookingNotification = new SP("InsertlnkBookingNotification", OpusAppVer.Opus62, 1506, "");
@@ -431,7 +431,7 @@ namespace OPUS.DataAccess
 
 
 		#region ---------- SelectPlannerNoteByID ------------
-		[OpusDB("SelectPlannerNoteByID", 2030, OpusAppVer.Opus60, 0, OpusBuild.Unavailable)]
+		[OpusDB("SelectPlannerNoteByID", 2030, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public SP SelectPlannerNoteByID()
 		{
 			SP selectPlannerNoteByID = new SP("SelectPlannerNoteByID", OpusAppVer.Opus60, 0, "");
@@ -464,7 +464,7 @@ namespace OPUS.DataAccess
 		/// The extra version and number pair here matches the extra pair given to the SP
 		/// constructor below.
 		/// </summary>
-		[OpusDB("SelectPlannerNoteList", 2040, OpusAppVer.Opus60, 0, OpusBuild.Unavailable, OpusAppVer.Opus70, 1855)]
+		[OpusDB("SelectPlannerNoteList", 2040, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1855)]
 		public SP SelectPlannerNoteList()
 		{
 			SP selectPlannerNoteList = new SP("SelectPlannerNoteList", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus70, 1855);

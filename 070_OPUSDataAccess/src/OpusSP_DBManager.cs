@@ -1,6 +1,4 @@
 using System;
-using Opus.DataAccess;
-using Opus.Enums;
 using OPUS.Main;
 
 namespace OPUS.DataAccess
@@ -13,7 +11,7 @@ namespace OPUS.DataAccess
 		/// The version range in this attribute matches the arguments passed to the SP constructor
 		/// below.
 		/// </summary>
-		[OpusDB("CreateNewPriceList", 1761, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1345)]
+		[OpusDB("CreateNewPriceList", 1761, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1345)]
 		public SP CreateNewPriceList1345()
 		{
 			// This first version of CreateNewPriceList creates the list and copies prices but
@@ -102,7 +100,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("CreateNewPriceList", 1761, OpusAppVer.Opus60, 1345, OpusBuild.Max, OpusAppVer.Opus60, 1347)]
+		[OpusDB("CreateNewPriceList", 1761, OpusAppVer.Opus60, 1345, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1347)]
 		public SP CreateNewPriceList1347()
 		{
 			// This body matches CreateNewPriceList1345 except for the final SELECT.
@@ -182,7 +180,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("SelectBookingByID", 1770, OpusAppVer.Opus60, 1199, OpusBuild.Max, OpusAppVer.Opus60, 1341)]
+		[OpusDB("SelectBookingByID", 1770, OpusAppVer.Opus60, 1199, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1341)]
 		public SP SelectBookingByID1341()
 		{
 			// Each booking row comes back with two computed columns, BookingHistoryType and
@@ -213,7 +211,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("DeleteBooking", 1830, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus60, 1341)]
+		[OpusDB("DeleteBooking", 1830, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1341)]
 		public SP DeleteBooking1341()
 		{
 			// Deleting a booking also repairs the BookingHistory chain that links old and new
@@ -273,7 +271,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 1282, OpusBuild.Max, OpusAppVer.Opus60, 1346)]
+		[OpusDB("SelectNewCustomerNo", 135, OpusAppVer.Opus60, 1282, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1346)]
 		public SP SelectNewCustomerNo1346()
 		{
 			// @CustomerNo is an output parameter. The search below runs only while it is 0 or
@@ -462,7 +460,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("SelectApplication", 1490, OpusAppVer.Opus62, 1564, OpusBuild.Max, OpusAppVer.Opus62, 1582)]
+		[OpusDB("SelectApplication", 1490, OpusAppVer.Opus62, 1564, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1582)]
 		public SP SelectApplication1582()
 		{
 			// SelectApplication always reads the single Application row with ApplicationID = 1.
@@ -492,7 +490,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("SelectApplication", 1490, OpusAppVer.Opus60, 0, OpusBuild.Max, OpusAppVer.Opus62, 1564)]
+		[OpusDB("SelectApplication", 1490, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1564)]
 		public SP SelectApplication1564()
 		{
 			SP sp = new SP("SelectApplication", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1564);
@@ -516,7 +514,7 @@ namespace OPUS.DataAccess
 			return sp;
 		}
 
-		[OpusDB("SelectApplication", 1490, OpusAppVer.Opus62, 1582, OpusBuild.Max, OpusAppVer.Opus71, 2173)]
+		[OpusDB("SelectApplication", 1490, OpusAppVer.Opus62, 1582, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2173)]
 		public SP SelectApplication2173()
 		{
 			// This later version returns the same column list as SelectApplication1564, without

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// 2700, 2700 to 2747 and 2747 to 2972. A new version should start at the build where the
         /// previous one ends, so that no build is left without a script.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2447, OpusBuild.Any, OpusAppVer.Opus71, 2700)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2447, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2700)]
         public SP InsertBusiness2700()
         {
             // The version range given here must match the range in the OpusDB attribute above.
@@ -187,7 +187,7 @@ namespace OPUS.DataAccess
         /// This builder is the same as the previous one except for the added BellarenCostCenter
         /// parameter. The parameter is stored in EconomySettingActor.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2700, OpusBuild.Any, OpusAppVer.Opus71, 2747)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2700, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2747)]
         public SP InsertBusiness2747()
         {
             // This range starts at 2700, where the previous script's range ends, and runs up to
@@ -323,7 +323,7 @@ namespace OPUS.DataAccess
         /// This builder is the same as the previous one except that it also accepts SubunitNumber.
         /// The value is stored in BusinessActor, not in the economy settings.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2747, OpusBuild.Any, OpusAppVer.Opus71, 2972)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2747, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2972)]
         public SP InsertBusiness2972()
         {
             // This range runs from 2747 up to 2972, continuing directly from the previous script's

@@ -5,7 +5,6 @@ namespace OPUS.DataAccess
 {
     using System.Data.SqlClient;
     using System.Windows.Forms;
-	using Rallavik.BusinessLogic.Dal.DataAccess;
 
 	/// <summary>
     /// Opus.DataAccess.OpusSP
@@ -18,7 +17,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Anmaler/informant registreras via sköterskans sida och ska visas i listan över Anmälare.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2445, OpusBuild.Infinity, OpusAppVer.Opus71, (short)2460)]
+        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2445, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2460)]
         public SP InsertGuardian2460()
         {
             // The first two versions give the build range this script covers, 2445 up to 2460.
@@ -127,7 +126,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This version starts at 2460, where the previous one ends, and covers up to 2555.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2460, OpusBuild.Infinity, OpusAppVer.Opus71, (short)2555)]
+        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2460, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2555)]
         public SP InsertGuardian2555()
         {
             SP _SP = new SP("InsertGuardian", OpusAppVer.Opus71, (short)2460, "", OpusAppVer.Opus71, (short)2555);
@@ -206,7 +205,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ny kolumn för informanten att dennes D-nummer ej ska maskas i utskrifstläget.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2555, OpusBuild.Infinity, OpusAppVer.Opus71, (short)2798)]
+        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2555, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2798)]
         public SP InsertGuardian2798()
         {
             // This version covers builds 2555 to 2798.
@@ -295,7 +294,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ny kolumn för informanten att dennes testnummer ej ska maskas i utskrifstläget.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2798, OpusBuild.Infinity, OpusAppVer.Opus71, (short)2874)]
+        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2798, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)2874)]
         public SP InsertGuardian2874()
         {
             // This version covers builds 2798 to 2874.
@@ -383,7 +382,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ny kolumn för informanten att dennes &amp;apos;65+ Test nr&amp;apos; ej ska maskas i utskrifstläget.
         /// </summary>
-        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2874, OpusBuild.Infinity, OpusAppVer.Opus71, (short)3096)]
+        [OpusDB("InsertGuardian", (short)5700, OpusAppVer.Opus71, (short)2874, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)3096)]
         public SP InsertGuardian3108()
         {
             // This version starts at 2874, where the previous one ends.

@@ -1,8 +1,6 @@
 using System;
 using OPUS.Main;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.BLEntity;
-using OPUS.UIBase;
 using System.Windows.Forms;
 using System.Data.SqlClient;
 

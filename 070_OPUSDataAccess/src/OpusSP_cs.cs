@@ -10,12 +10,12 @@ namespace OPUS.DataAccess
         /// ranges chain without a gap, and this end bound must move together with the next method's
         /// start bound.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2045, OpusBuild.DefaultAll, OpusAppVer.Opus71, 2084)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2045, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2084)]
         public SP InsertBusiness2084()
         {
             // The name and build bounds passed here repeat the attribute above. When one range
             // changes, both must be changed to match.
-            SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, 2045, "", OpusBuild.DefaultAll, OpusAppVer.Opus71, 2084);
+            SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, 2045, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2084);
             // _commandLine is a shared field, not a local. Resetting it first keeps text from
             // whatever script was built before out of this one.
             _commandLine = "";
@@ -169,11 +169,11 @@ namespace OPUS.DataAccess
         /// This range is 2084 to 2203. It starts where InsertBusiness2084 ends and ends where
         /// InsertBusiness2254 starts.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2084, OpusBuild.DefaultAll, OpusAppVer.Opus71, 2203)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2084, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2203)]
         public SP InsertBusiness2203()
         {
             // These bounds must stay identical to the attribute on this method.
-            SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, 2084, "", OpusBuild.DefaultAll, OpusAppVer.Opus71, 2203);
+            SP sp = new SP("InsertBusiness", OpusAppVer.Opus71, 2084, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2203);
             // This resets the shared field before building, as in the previous method.
             _commandLine = "";
             _commandLine += "    CREATE PROCEDURE dbo.InsertBusiness \n";
@@ -297,7 +297,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This range is 2203 to 2254 and continues from InsertBusiness2203.
         /// </summary>
-        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2203, OpusBuild.DefaultAll, OpusAppVer.Opus71, 2254)]
+        [OpusDB("InsertBusiness", 800, OpusAppVer.Opus71, 2203, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2254)]
         public SP InsertBusiness2254()
         {
             // These bounds must stay identical to the attribute on this method.

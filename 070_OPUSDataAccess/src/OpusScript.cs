@@ -89,19 +89,19 @@ namespace OPUS.DataAccess {
       }
 
 
-      [OpusDB("InstallCommon", 10, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.All)]
+      [OpusDB("InstallCommon", 10, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
       public Script InstallCommon() {
          return new Script("InstallCommon.sql", OpusAppVer.Opus60, 0, "");
       }
-      [OpusDB("InstallMembership", 20, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.All)]
+      [OpusDB("InstallMembership", 20, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
       public Script InstallMembership() {
          return new Script("InstallMembership.sql", OpusAppVer.Opus60, 0, "");
       }
-      [OpusDB("InstallPersonalization", 30, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.All)]
+      [OpusDB("InstallPersonalization", 30, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
       public Script InstallPersonalization() {
          return new Script("InstallPersonalization.sql", OpusAppVer.Opus60, 0, "");
       }
-      [OpusDB("InstallProfile", 40, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.All)]
+      [OpusDB("InstallProfile", 40, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
       public Script InstallProfile() {
          return new Script("InstallProfile.sql", OpusAppVer.Opus60, 0, "");
       }
@@ -109,11 +109,11 @@ namespace OPUS.DataAccess {
       /// This attribute's Name includes ".sql", so AddScript finds it only with "InstallRoles.sql",
       /// not "InstallRoles".
       /// </summary>
-      [OpusDB("InstallRoles.sql", 50, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.All)]
+      [OpusDB("InstallRoles.sql", 50, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
       public Script InstallRoles() {
          return new Script("InstallRoles.sql", OpusAppVer.Opus60, 0, "");
       }
-      [OpusDB("InstallWebEventSqlProvider", 60, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.All)]
+      [OpusDB("InstallWebEventSqlProvider", 60, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
       public Script InstallWebEventSqlProvider() {
          return new Script("InstallWebEventSqlProvider.sql", OpusAppVer.Opus60, 0, "");
       }

@@ -1,13 +1,10 @@
 using System;
 using OPUS.Main;
-using OPUS.LookUp;
-using OPUS.BusinessLogic.Printing;
 
 namespace OPUS.DataAccess
 {
-    internal class OpusSP
+    internal partial class OpusSP
     {
-        private string _commandLine;
 
         // Stored procedures
 

@@ -2,7 +2,6 @@
 
 using System.CodeDom.Compiler;
 using System.Runtime.CompilerServices;
-using OPUS.DataAccess.Attribute;
 
 #endregion
 

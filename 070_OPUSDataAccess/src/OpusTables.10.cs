@@ -3,7 +3,7 @@ using System.Linq;
 
 namespace OPUS.DataAccess
 {
-    internal class OpusTables
+    internal partial class OpusTables
     {
         /// <summary>
         /// OrderNum is copied onto every table built by this instance, so it must be set before any
@@ -25,7 +25,7 @@ namespace OPUS.DataAccess
         /// sequence used across this file, rising by 5 each time. A new table added in this region
         /// should keep the sequence unique.
         /// </summary>
-        [OpusDB("Fylke", 10110, OpusAppVer.Opus51, 0, Main.OpusBuild.CurrentBuild)]
+        [OpusDB("Fylke", 10110, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public Table TableFylke()
         {
             // In every method, idx is the build number of columns present since the table's first
@@ -62,7 +62,7 @@ namespace OPUS.DataAccess
 
         #region GlobalSettings
 
-        [OpusDB("GlobalSettings", 10115, OpusAppVer.Opus51, 0, Main.OpusBuild.CurrentBuild)]
+        [OpusDB("GlobalSettings", 10115, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public Table TableGlobalSettings()
         {
             const short idx = 0;
@@ -100,7 +100,7 @@ namespace OPUS.DataAccess
         /// which the other table attributes in this file do not. The same pair is passed to the
         /// Table constructor below, and the two must be changed together.
         /// </summary>
-        [OpusDB("Helse", 10120, OpusAppVer.Opus51, 0, Main.OpusBuild.CurrentBuild, OpusAppVer.Opus71, 1886)]
+        [OpusDB("Helse", 10120, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1886)]
         public Table TableHelse()
         {
             const short idx = 0;
@@ -266,7 +266,7 @@ namespace OPUS.DataAccess
         #endregion
         #region Henvisning
 
-        [OpusDB("Henvisning", 10125, OpusAppVer.Opus51, 0, Main.OpusBuild.CurrentBuild)]
+        [OpusDB("Henvisning", 10125, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public Table TableHenvisning()
         {
             const short idx = 0;
@@ -313,7 +313,7 @@ namespace OPUS.DataAccess
         #endregion
         #region INI
 
-        [OpusDB("INI", 10130, OpusAppVer.Opus51, 0, Main.OpusBuild.CurrentBuild)]
+        [OpusDB("INI", 10130, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public Table TableINI()
         {
             const short idx = 0;
@@ -357,7 +357,7 @@ namespace OPUS.DataAccess
         #region Payment (OCR) File
         #region InvoicePaymentFile
 
-        [OpusDB("InvoicePaymentFile", 10135, OpusAppVer.Opus51, 0, Main.OpusBuild.CurrentBuild)]
+        [OpusDB("InvoicePaymentFile", 10135, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public Table TableInvoicePaymentFile()
         {
             const short idx = 0;
@@ -400,7 +400,7 @@ namespace OPUS.DataAccess
         #endregion
         #region InvoicePaymentRecord
 
-        [OpusDB("InvoicePaymentRecord", 10140, OpusAppVer.Opus51, 0, Main.OpusBuild.CurrentBuild)]
+        [OpusDB("InvoicePaymentRecord", 10140, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public Table TableInvoicePaymentRecord()
         {
             const short idx = 0;
@@ -455,7 +455,7 @@ namespace OPUS.DataAccess
         #endregion
         #region InvoicePaymentSection
 
-        [OpusDB("InvoicePaymentSection", 10145, OpusAppVer.Opus51, 0, Main.OpusBuild.CurrentBuild)]
+        [OpusDB("InvoicePaymentSection", 10145, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public Table TableInvoicePaymentSection()
         {
             const short idx = 0;

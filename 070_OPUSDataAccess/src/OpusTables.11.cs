@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// The attribute registers this table under the name "Journal" with the number 10150.
         /// JrLocked below uses 10151, so each table needs its own number here.
         /// </summary>
-        [OpusDB("Journal", 10150, OpusAppVer.Opus51, 0, OpusBuild.All)]
+        [OpusDB("Journal", 10150, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
         public Table TableJournal()
         {
             // A Since of 0 marks columns that exist from the table's first version. Columns added
@@ -223,7 +223,7 @@ namespace OPUS.DataAccess
         /// The JrLocked registration starts at Opus62 build 1683, not Opus51. An upgrade from an
         /// older database therefore creates this table together with Journal.LockedByPatient.
         /// </summary>
-        [OpusDB("JrLocked", 10151, OpusAppVer.Opus62, 1683, OpusBuild.All)]
+        [OpusDB("JrLocked", 10151, OpusAppVer.Opus62, 1683, OPUS.Main.OpusBuild.General)]
         public Table TableJrLocked()
         {
             // Since is 1683 here, not 0, because this table first appears at Opus62 build 1683.

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// arguments, including the trailing Opus51 and 10000, so a change to one should be made to
         /// the other as well.
         /// </summary>
-        [OpusDB("Pasient", 10280, OpusAppVer.Opus51, 0x0000, OpusBuild.Latest, OpusAppVer.Opus51, 10000)]
+        [OpusDB("Pasient", 10280, OpusAppVer.Opus51, 0x0000, OPUS.Main.OpusBuild.General, OpusAppVer.Opus51, 10000)]
         public Table TablePasient()
         {
             Table objTable;
@@ -261,7 +261,7 @@ namespace OPUS.DataAccess
         /// Unlike Pasient, this attribute has no trailing version and phase pair, and the Table
         /// constructor is called with a description instead.
         /// </summary>
-        [OpusDB("Payments", 10285, OpusAppVer.Opus51, 0x0000, OpusBuild.Latest)]
+        [OpusDB("Payments", 10285, OpusAppVer.Opus51, 0x0000, OPUS.Main.OpusBuild.General)]
         public Table TablePayments()
         {
             Table objTable;

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
 		/// The second argument looks like a per-table number; it reads as distinct from the one on
 		/// TrygdeTakster, so a copied method needs its own value.
 		/// </summary>
-		[OpusDB("TRefSkjema", 10430, OpusAppVer.Opus51 , 0, OpusBuild.FullBuild)]
+		[OpusDB("TRefSkjema", 10430, OpusAppVer.Opus51 , 0, OPUS.Main.OpusBuild.General)]
 		public Table TableTRefSkjema()
 		{
 			short iVer = 0;
@@ -254,7 +254,7 @@ namespace OPUS.DataAccess
 		/// This table is created at Opus51 version 0, as TRefSkjema is. Its columns that use iVer
 		/// belong to that first layout.
 		/// </summary>
-		[OpusDB("TrygdeTakster", 10435, OpusAppVer.Opus51, 0, OpusBuild.FullBuild)]
+		[OpusDB("TrygdeTakster", 10435, OpusAppVer.Opus51, 0, OPUS.Main.OpusBuild.General)]
 		public Table TableTrygdeTakster()
 		{
 			short iVer = 0;

@@ -1,7 +1,6 @@
 namespace OPUS.DataAccess
 {
     using OPUS.BusinessLogic;
-    using OPUS.GlobalConstants;
     using OPUS.Main;
 
     internal partial class OpusTables
@@ -13,7 +12,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Table for export of bookkeeping to file or service
         /// </summary>
-        [OpusDB("FileEcoExport", 10531, OpusAppVer.Opus62, 1544, OpusBuild.Unknown)]
+        [OpusDB("FileEcoExport", 10531, OpusAppVer.Opus62, 1544, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TableFileEcoExport()
         {
             // Every column below that reuses this build number was added when the table was
@@ -96,7 +95,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Export table for Norway for Oracle economy type
         /// </summary>
-        [OpusDB("NExport", 10500, OpusAppVer.Opus51, 299, OpusBuild.Unknown)]
+        [OpusDB("NExport", 10500, OpusAppVer.Opus51, 299, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TableNExport()
         {
             short BuildNo = 299;
@@ -142,7 +141,7 @@ namespace OPUS.DataAccess
 
         #region DkSI_Invoice
 
-        [OpusDB("DkSI_Invoice", 10505, OpusAppVer.Opus51, 300, OpusBuild.Unknown)]
+        [OpusDB("DkSI_Invoice", 10505, OpusAppVer.Opus51, 300, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TableDkSI_Invoice()
         {
             short BuildNo = 300;
@@ -168,7 +167,7 @@ namespace OPUS.DataAccess
 
         #region EdifactEnvelope
 
-        [OpusDB("EdifactEnvelope", 10510, OpusAppVer.Opus51, 300, OpusBuild.Unknown)]
+        [OpusDB("EdifactEnvelope", 10510, OpusAppVer.Opus51, 300, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TableEdifactEnvelope()
         {
             short BuildNo = 300;
@@ -200,7 +199,7 @@ namespace OPUS.DataAccess
 
         #region EdifactMessage
 
-        [OpusDB("EdifactMessage", 10515, OpusAppVer.Opus51, 300, OpusBuild.Unknown)]
+        [OpusDB("EdifactMessage", 10515, OpusAppVer.Opus51, 300, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TableEdifactMessage()
         {
             short BuildNo = 300;
@@ -224,7 +223,7 @@ namespace OPUS.DataAccess
 
         #region EdifactReceivedEnvelope
 
-        [OpusDB("EdifactReceivedEnvelope", 10520, OpusAppVer.Opus51, 302, OpusBuild.Unknown)]
+        [OpusDB("EdifactReceivedEnvelope", 10520, OpusAppVer.Opus51, 302, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TableEdifactReceivedEnvelope()
         {
             short BuildNo = 302;
@@ -255,7 +254,7 @@ namespace OPUS.DataAccess
 
         #region EdifactReceivedMessage
 
-        [OpusDB("EdifactReceivedMessage", 10525, OpusAppVer.Opus51, 302, OpusBuild.Unknown)]
+        [OpusDB("EdifactReceivedMessage", 10525, OpusAppVer.Opus51, 302, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TableEdifactReceivedMessage()
         {
             short BuildNo = 302;
@@ -287,7 +286,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Table for the items in the economy export
         /// </summary>
-        [OpusDB("EcoExportItem", 10530, OpusAppVer.Opus51, 310, OpusBuild.Unknown)]
+        [OpusDB("EcoExportItem", 10530, OpusAppVer.Opus51, 310, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TableEcoExportItem()
         {
             short BuildNo = 310;
@@ -350,7 +349,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Pay terminal physical properties table
         /// </summary>
-        [OpusDB("PayTerminalPhysical", 12100, OpusAppVer.Opus60, 0, OpusBuild.Unknown)]
+        [OpusDB("PayTerminalPhysical", 12100, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TablePayTerminalPhysical()
         {
             // This table and the other pay terminal tables start at build 0 of Opus60. Their
@@ -399,7 +398,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Pay terminal logical properties table
         /// </summary>
-        [OpusDB("PayTerminalLogical", 12101, OpusAppVer.Opus60, 0, OpusBuild.Unknown)]
+        [OpusDB("PayTerminalLogical", 12101, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TablePTLogical()
         {
             short BuildNo = 0;
@@ -436,7 +435,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Pay terminal/business link table
         /// </summary>
-        [OpusDB("PayTerminalLink", 12102, OpusAppVer.Opus60, 0, OpusBuild.Unknown)]
+        [OpusDB("PayTerminalLink", 12102, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TablePayTerminalLink()
         {
             short BuildNo = 0;
@@ -470,7 +469,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Batch
         /// </summary>
-        [OpusDB("ExportedInvoiceBatch", 12400, OpusAppVer.Opus70, 0, OpusBuild.Unknown)]
+        [OpusDB("ExportedInvoiceBatch", 12400, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
         public OPUS.DataAccess.Table TableExportedInvoiceBatch()
         {
             short BuildNo = 0;

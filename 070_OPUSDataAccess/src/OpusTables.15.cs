@@ -275,7 +275,7 @@ namespace OPUS.DataAccess
                 12600,
                 OpusAppVer.Opus62,
                 1574,
-                OpusBuild.Build029)]
+                OPUS.Main.OpusBuild.General)]
         public Table TableNoNAV0807()
         {
             // Unlike the other tables, this one is tagged with its own line number (1574), and the

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// The attribute's build number matches buildInVersion below, so every column, the index
         /// and the foreign keys of this table carry one build value.
         /// </summary>
-        [OpusDB("NoNAV08072019", (short)12610, OpusAppVer.Opus71, (short)2750, OPUS.Main.OpusBuild.Current)]
+        [OpusDB("NoNAV08072019", (short)12610, OpusAppVer.Opus71, (short)2750, OPUS.Main.OpusBuild.General)]
         public Table TableNoNAV08072019()
         {
             // Each Fields.Add, Indexes.Add and ForeignKeys.Add call below reuses this value. A
@@ -161,7 +161,7 @@ namespace OPUS.DataAccess
 
         #region 2018
 
-        [OpusDB("NoNAVResponseMessage", (short)12601, OpusAppVer.Opus62, (short)1556, OpusBuild.Current)]
+        [OpusDB("NoNAVResponseMessage", (short)12601, OpusAppVer.Opus62, (short)1556, OPUS.Main.OpusBuild.General)]
         public Table TableNoNAVResponseMessage()
         {
             // This table gives its columns and indexes this local build value, not the build named
@@ -209,7 +209,7 @@ namespace OPUS.DataAccess
         /// FraDato and TilDato came in a later build, so databases created at the earlier build
         /// gain them in an upgrade. Rows that existed before then hold null in both.
         /// </summary>
-        [OpusDB("NoBehForm", (short)12602, OpusAppVer.Opus62, (short)1584, OpusBuild.Current)]
+        [OpusDB("NoBehForm", (short)12602, OpusAppVer.Opus62, (short)1584, OPUS.Main.OpusBuild.General)]
         public Table TableNoBehForm()
         {
             short buildInVersion = 1584;
@@ -245,7 +245,7 @@ namespace OPUS.DataAccess
         /// The attribute uses OpusBuild.Unknown here, whereas the tables above use
         /// OpusBuild.Current.
         /// </summary>
-        [OpusDB("lnkBetalingEDI", (short)12603, OpusAppVer.Opus62, (short)1584, OpusBuild.Unknown)]
+        [OpusDB("lnkBetalingEDI", (short)12603, OpusAppVer.Opus62, (short)1584, OPUS.Main.OpusBuild.General)]
         public Table TablelnkBetalingEDI()
         {
             short buildInVersion = 1584;
@@ -283,7 +283,7 @@ namespace OPUS.DataAccess
             return objTable;
         }
 
-        [OpusDB("CommunicationTemplate", (short)12604, OpusAppVer.Opus62, (short)1604, OpusBuild.Unknown)]
+        [OpusDB("CommunicationTemplate", (short)12604, OpusAppVer.Opus62, (short)1604, OPUS.Main.OpusBuild.General)]
         public Table TableCommunicationTemplate()
         {
             short buildInVersion = 1604;
@@ -321,7 +321,7 @@ namespace OPUS.DataAccess
             return objTable;
         }
 
-        [OpusDB("DentalRecordCommunicationItem", (short)12605, OpusAppVer.Opus62, (short)1604, OpusBuild.Unknown)]
+        [OpusDB("DentalRecordCommunicationItem", (short)12605, OpusAppVer.Opus62, (short)1604, OPUS.Main.OpusBuild.General)]
         public Table TableDentalRecordCommunicationItem()
         {
             short buildInVersion = 1604;
@@ -355,7 +355,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// The table id 15000 is outside the 126xx range used by the other tables in this file.
         /// </summary>
-        [OpusDB("AuthorizationAssignment", (short)15000, OpusAppVer.Opus62, (short)1642, OpusBuild.Unknown)]
+        [OpusDB("AuthorizationAssignment", (short)15000, OpusAppVer.Opus62, (short)1642, OPUS.Main.OpusBuild.General)]
         public Table TableAuthorizationAssignment()
         {
             short buildInVersion = 1642;

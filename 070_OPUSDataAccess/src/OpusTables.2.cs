@@ -2,7 +2,6 @@ using System.Data.Sql;
 using System.Windows.Forms;
 using OPUS.Main;
 using OPUS.DataAccess;
-using OPUS.DataAccessObject;
 using System.Security.Principal;
 using System.ComponentModel;
 
@@ -20,7 +19,7 @@ namespace OPUS.DataAccess
     /// table name and the sort order 43, which places it among the other tables. The version, build
     /// and OpusBuild.Definition arguments follow those two.
     /// </summary>
-    [OpusDB("PatientActor", 43, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("PatientActor", 43, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table TablePatientActor()
     {
       // The value 0 marks the base build of the table. Any column, key or index added in a later
@@ -104,7 +103,7 @@ namespace OPUS.DataAccess
       return objTable;
     }
 
-    [OpusDB("EconomySettingActor", 44, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("EconomySettingActor", 44, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table EconomySettingActor()
     {
       // Builds the EconomySettingActor definition, which holds one row of billing and reminder
@@ -176,7 +175,7 @@ namespace OPUS.DataAccess
     /// This table was first created in build 1277, so iCurTableNo is 1277 rather than 0. Columns
     /// added later, such as SenderEmail at 1507, carry their own higher build.
     /// </summary>
-    [OpusDB("EmailSetting", 45, OpusAppVer.Opus60, 1277, OpusBuild.Definition)]
+    [OpusDB("EmailSetting", 45, OpusAppVer.Opus60, 1277, OPUS.Main.OpusBuild.General)]
    public Table EmailSetting()
     {
       Table objTable;
@@ -217,7 +216,7 @@ namespace OPUS.DataAccess
       return objTable;
     }
 
-    [OpusDB("Address", 50, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("Address", 50, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table TableAddress()
     {
       Table objTable;
@@ -256,7 +255,7 @@ namespace OPUS.DataAccess
       return objTable;
     }
 
-    [OpusDB("ActorFreeTextRecord", 51, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("ActorFreeTextRecord", 51, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table TableActorFreeTextRecord()
     {
       Table objTable;
@@ -279,7 +278,7 @@ namespace OPUS.DataAccess
       return objTable;
     }
 
-    [OpusDB("ImageActor", 52, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("ImageActor", 52, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table TableImageActor()
     {
       Table objTable;
@@ -305,7 +304,7 @@ namespace OPUS.DataAccess
       return objTable;
     }
 
-    [OpusDB("ActorRememberNotes", 53, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("ActorRememberNotes", 53, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table TableActorRememberNotes()
     {
       Table objTable;
@@ -335,7 +334,7 @@ namespace OPUS.DataAccess
       return objTable;
     }
 
-    [OpusDB("PasswordActor", 54, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("PasswordActor", 54, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table TablePasswordActor()
     {
       Table objTable;
@@ -363,7 +362,7 @@ namespace OPUS.DataAccess
     }
 
 
-    [OpusDB("Office", 60, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("Office", 60, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table TableOffice()
     {
       Table objTable;
@@ -382,7 +381,7 @@ namespace OPUS.DataAccess
       return objTable;
     }
 
-    [OpusDB("Room", 70, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("Room", 70, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table TableRoom()
     {
       Table objTable;
@@ -407,7 +406,7 @@ namespace OPUS.DataAccess
       return objTable;
     }
 
-    [OpusDB("Computer", 80, OpusAppVer.Opus60, 0, OpusBuild.Definition)]
+    [OpusDB("Computer", 80, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
    public Table TableComputer()
     {
       Table objTable;

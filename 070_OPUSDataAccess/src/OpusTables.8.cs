@@ -1,5 +1,3 @@
-using Opus.Core;
-using OpusBusinessLogic;
 
 
 namespace OPUS.DataAccess

@@ -4,7 +4,7 @@ namespace OPUS.DataAccess
 {
 	internal partial class OpusTables
 	{
-		[OpusDB("EmployeeActor", 12, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("EmployeeActor", 12, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public Table TableEmployeeActor()
 		{
 			short yearTo = 0;
@@ -128,7 +128,7 @@ namespace OPUS.DataAccess
 		}
 
 
-		[OpusDB("EnterpriseActor", 16, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("EnterpriseActor", 16, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public Table TableEnterpriseActor()
 		{
 			short yearTo = 0;
@@ -150,7 +150,7 @@ namespace OPUS.DataAccess
 		}
 
 
-		[OpusDB("BusinessActor", 18, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("BusinessActor", 18, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public Table TableBusinessActor()
 		{
 			short yearTo = 0;
@@ -274,7 +274,7 @@ namespace OPUS.DataAccess
 			return tbl;
 		}
 
-		[OpusDB("CustomerActor", 19, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("CustomerActor", 19, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public Table TableCustomerActor()
 		{
 			short yearTo = 0;
@@ -327,7 +327,7 @@ namespace OPUS.DataAccess
 		/// The two trailing arguments mark the whole table as dropped at Opus71 build 1886, and
 		/// they match the arguments passed to the Table constructor below.
 		/// </summary>
-		[OpusDB("ContactActor", 20, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus71, 1886)]
+		[OpusDB("ContactActor", 20, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1886)]
 		public Table TableContactActor()
 		{
 			short yearTo = 0;
@@ -359,7 +359,7 @@ namespace OPUS.DataAccess
 			return tbl;
 		}
 
-		[OpusDB("SocialInsuranceOfficeActor", 25, OpusAppVer.Opus60, 0, OpusBuild.All)]
+		[OpusDB("SocialInsuranceOfficeActor", 25, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public Table TableSocialInsuranceOfficeActor()
 		{
 			short yearTo = 0;
@@ -378,7 +378,7 @@ namespace OPUS.DataAccess
 			return tbl;
 		}
 
-		[OpusDB("District", 27, OpusAppVer.Opus71, 2218, OpusBuild.All)]
+		[OpusDB("District", 27, OpusAppVer.Opus71, 2218, OPUS.Main.OpusBuild.General)]
 		public Table TableDistrict()
 		{
 			// This holds the build the table appears in, not an end build, so every column and key
@@ -403,7 +403,7 @@ namespace OPUS.DataAccess
 		/// The order number 10467 is far above the range used by the other tables in this file, and
 		/// the StudentActor table next to it takes 10468.
 		/// </summary>
-		[OpusDB("TeacherActor", 10467, OpusAppVer.Opus70, 0, OpusBuild.All)]
+		[OpusDB("TeacherActor", 10467, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
 		public Table TableTeacherActor()
 		{
 			short yearTo = 0;
@@ -427,7 +427,7 @@ namespace OPUS.DataAccess
 			return tbl;
 		}
 
-		[OpusDB("StudentActor", 10468, OpusAppVer.Opus70, 0, OpusBuild.All)]
+		[OpusDB("StudentActor", 10468, OpusAppVer.Opus70, 0, OPUS.Main.OpusBuild.General)]
 		public Table TableStudentActor()
 		{
 			short yearTo = 0;

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
     internal partial class OpusUpdate
     {
         #region Version 6.2 and 6.2 Service Packs
-        [OpusDB(1687, OpusAppVer.Opus62, 1687, OpusBuild.AnyBuild)]
+        [OpusDB(1687, OpusAppVer.Opus62, 1687, OPUS.Main.OpusBuild.General)]
         public void Update1687()
         {
             // Every column is created only when it is missing, so a database that is partly
@@ -52,7 +52,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateGuardian"); 
         }
 
-        [OpusDB(1688, OpusAppVer.Opus62, 1688, OpusBuild.AnyBuild)]
+        [OpusDB(1688, OpusAppVer.Opus62, 1688, OPUS.Main.OpusBuild.General)]
         public void Update1688()
         {
             if (DM.ObjectExist(ObjectType.Column, "CustomerActor", "Locked"))
@@ -71,14 +71,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1689, OpusAppVer.Opus62, 1689, OpusBuild.AnyBuild)]
+        [OpusDB(1689, OpusAppVer.Opus62, 1689, OPUS.Main.OpusBuild.General)]
         public void Update1689()
         {
             // Work periods with zero or negative duration are deleted.
             MSSQLDM.ExecuteSQL("delete from WorkPeriod where Duration <= 0");
         }
 
-        [OpusDB(1690, OpusAppVer.Opus62, 1690, OpusBuild.AnyBuild)]
+        [OpusDB(1690, OpusAppVer.Opus62, 1690, OPUS.Main.OpusBuild.General)]
         public void Update1690()
         {
             /* legger til nye innstillinger */
@@ -94,7 +94,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 263, true);
         }
 
-        [OpusDB(1691, OpusAppVer.Opus62, 1691, OpusBuild.AnyBuild)]
+        [OpusDB(1691, OpusAppVer.Opus62, 1691, OPUS.Main.OpusBuild.General)]
         public void Update1691()
         {
             // Moves bookings from an old category GUID to a new one and rewrites the old label
@@ -108,7 +108,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE Booking SET BookingCategory_GUID = CONVERT(uniqueIdentifier, '9012F142-2C56-49DB-9521-8B43A597C9C8'), Description = SUBSTRING(REPLACE(Description, 'Samordningstid', '#12 - preblokkering kode 12'),1,300) WHERE BookingCategory_GUID = CONVERT(uniqueIdentifier, '7B3B2377-9315-4D44-AD52-71132905AC73')");
         }
 
-        [OpusDB(1692, OpusAppVer.Opus62, 1692, OpusBuild.AnyBuild)]
+        [OpusDB(1692, OpusAppVer.Opus62, 1692, OPUS.Main.OpusBuild.General)]
         public void Update1692()
         {
             // Registers the permission entity before the Permission row for one user group is set
@@ -119,7 +119,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE Permission SET Permission = 32 WHERE PermissionEntity_ID = " + ((int)Entity.UnBlockClaim).GetHashCode().ToString() + " AND UserGroup_GUID = '{43E89BBA-F6A5-483F-9C7B-786CF4F7FCEC}'");
         }
 
-        [OpusDB(1693, OpusAppVer.Opus62, 1693, OpusBuild.AnyBuild)]
+        [OpusDB(1693, OpusAppVer.Opus62, 1693, OPUS.Main.OpusBuild.General)]
         public void Update1693()
         {
             // The user procedures are recreated after the expiry columns exist, since they read or
@@ -133,13 +133,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectUserByID");
         }
 
-        [OpusDB(1694, OpusAppVer.Opus62, 1694, OpusBuild.AnyBuild)]
+        [OpusDB(1694, OpusAppVer.Opus62, 1694, OPUS.Main.OpusBuild.General)]
         public void Update1694()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.PasswordSetting, true);
         }
 
-        [OpusDB(1695, OpusAppVer.Opus62, 1695, OpusBuild.AnyBuild)]
+        [OpusDB(1695, OpusAppVer.Opus62, 1695, OPUS.Main.OpusBuild.General)]
         public void Update1695()
         {
             /* legger til nye innstillinger */
@@ -155,13 +155,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 273, true);
         }
 
-        [OpusDB(1696, OpusAppVer.Opus62, 1696, OpusBuild.AnyBuild)]
+        [OpusDB(1696, OpusAppVer.Opus62, 1696, OPUS.Main.OpusBuild.General)]
         public void Update1696()
         {
 
         }
 
-        [OpusDB(1697, OpusAppVer.Opus62, 1697, OpusBuild.AnyBuild)]
+        [OpusDB(1697, OpusAppVer.Opus62, 1697, OPUS.Main.OpusBuild.General)]
         public void Update1697()
         {
             
@@ -169,13 +169,13 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Version 7 and 7 Service Packs
-        [OpusDB(1698, OpusAppVer.Opus62, 1698, OpusBuild.AnyBuild)]
+        [OpusDB(1698, OpusAppVer.Opus62, 1698, OPUS.Main.OpusBuild.General)]
         public void Update1698()
         {
 
         }
 
-        [OpusDB(1699, OpusAppVer.Opus70, 1699, OpusBuild.AnyBuild)]
+        [OpusDB(1699, OpusAppVer.Opus70, 1699, OPUS.Main.OpusBuild.General)]
         public void Update1699()
         {
             int affected = 0;
@@ -191,7 +191,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLScalar("INSERT INTO [VAT]   ([VATName] ,[VATValue]) VALUES ('Moms 25',25)", ref affected, ref errmsg);
         }
 
-        [OpusDB(1700, OpusAppVer.Opus70, 1700, OpusBuild.AnyBuild)]
+        [OpusDB(1700, OpusAppVer.Opus70, 1700, OPUS.Main.OpusBuild.General)]
         public void Update1700()
         {
             /* legger til nye innstillinger */
@@ -204,14 +204,14 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 275, true);
         }
 
-        [OpusDB(1701, OpusAppVer.Opus62, 1701, OpusBuild.AnyBuild)]
+        [OpusDB(1701, OpusAppVer.Opus62, 1701, OPUS.Main.OpusBuild.General)]
         public void Update1701()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Announcement", "GuardianName")) { DM.CreateField("Announcement", "GuardianName"); } 
 
         }
 
-        [OpusDB(1702, OpusAppVer.Opus70, 1702, OpusBuild.AnyBuild)]
+        [OpusDB(1702, OpusAppVer.Opus70, 1702, OPUS.Main.OpusBuild.General)]
         public void Update1702()
         {
             if (!DM.ObjectExist(ObjectType.Column, "InvoicePaymentRecord", "CustomerInfo")) { DM.CreateField("InvoicePaymentRecord", "CustomerInfo"); }
@@ -224,7 +224,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1703, OpusAppVer.Opus62, 1703, OpusBuild.AnyBuild)]
+        [OpusDB(1703, OpusAppVer.Opus62, 1703, OPUS.Main.OpusBuild.General)]
         public void Update1703()
         {
             int affected = 0;
@@ -236,25 +236,25 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLScalar("ALTER TABLE CustomerHistory ALTER COLUMN Guardian2PostalCode varchar(10)", ref affected, ref errmsg);
         }
 
-        [OpusDB(1704, OpusAppVer.Opus62, 1704, OpusBuild.AnyBuild)]
+        [OpusDB(1704, OpusAppVer.Opus62, 1704, OPUS.Main.OpusBuild.General)]
         public void Update1704()
         {
             
         }
 
-        [OpusDB(1705, OpusAppVer.Opus62, 1705, OpusBuild.AnyBuild)]
+        [OpusDB(1705, OpusAppVer.Opus62, 1705, OPUS.Main.OpusBuild.General)]
         public void Update1705()
         {
             
         }
 
-        [OpusDB(1706, OpusAppVer.Opus62, 1706, OpusBuild.AnyBuild)]
+        [OpusDB(1706, OpusAppVer.Opus62, 1706, OPUS.Main.OpusBuild.General)]
         public void Update1706()
         {
             
         }
 
-        [OpusDB(1707, OpusAppVer.Opus70, 1707, OpusBuild.AnyBuild)]
+        [OpusDB(1707, OpusAppVer.Opus70, 1707, OPUS.Main.OpusBuild.General)]
         public void Update1707()
         {
             /* legger til nye innstillinger */
@@ -264,13 +264,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 276, true);
         }
 
-        [OpusDB(1708, OpusAppVer.Opus62, 1708, OpusBuild.AnyBuild)]
+        [OpusDB(1708, OpusAppVer.Opus62, 1708, OPUS.Main.OpusBuild.General)]
         public void Update1708()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1709, OpusAppVer.Opus62, 1709, OpusBuild.AnyBuild)]
+        [OpusDB(1709, OpusAppVer.Opus62, 1709, OPUS.Main.OpusBuild.General)]
         public void Update1709()
         {
             int affected = 0;
@@ -279,7 +279,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLScalar("UPDATE InsuranceRatesNo SET Rate = 393 WHERE (PriceList_GUID = 'd9f4f480-ccff-4fc2-80d9-f4694f893fc1') AND (Insurance_GUID = '73e6c9d4-f74a-457f-bba0-a2e4a093fa96')", ref affected, ref errmsg);
         }
 
-        [OpusDB(1711, OpusAppVer.Opus62, 1711, OpusBuild.AnyBuild)]
+        [OpusDB(1711, OpusAppVer.Opus62, 1711, OPUS.Main.OpusBuild.General)]
         public void Update1711()
         {
             bool sql2005 = false;
@@ -337,7 +337,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1712, OpusAppVer.Opus62, 1712, OpusBuild.AnyBuild)]
+        [OpusDB(1712, OpusAppVer.Opus62, 1712, OPUS.Main.OpusBuild.General)]
         public void Update1712()
         {
 
@@ -364,7 +364,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1714, OpusAppVer.Opus62, 1714, OpusBuild.AnyBuild)]
+        [OpusDB(1714, OpusAppVer.Opus62, 1714, OPUS.Main.OpusBuild.General)]
         public void Update1714()
         {
             // The column is added only when the table exists; without it this step does nothing.
@@ -375,38 +375,38 @@ namespace OPUS.DataAccess
                 }
         }
 
-        [OpusDB(1716, OpusAppVer.Opus62, 1716, OpusBuild.AnyBuild)]
+        [OpusDB(1716, OpusAppVer.Opus62, 1716, OPUS.Main.OpusBuild.General)]
         public void Update1716()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ChangeDento, true);
         }
 
-        [OpusDB(1718, OpusAppVer.Opus62, 1718, OpusBuild.AnyBuild)]
+        [OpusDB(1718, OpusAppVer.Opus62, 1718, OPUS.Main.OpusBuild.General)]
         public void Update1718()
         {
             DM.CreateSP("InsertBookingImport");
         }
 
-        [OpusDB(1719, OpusAppVer.Opus62, 1719, OpusBuild.AnyBuild)]
+        [OpusDB(1719, OpusAppVer.Opus62, 1719, OPUS.Main.OpusBuild.General)]
         public void Update1719()
         {
             
         }
 
-        [OpusDB(1720, OpusAppVer.Opus62, 1720, OpusBuild.AnyBuild)]
+        [OpusDB(1720, OpusAppVer.Opus62, 1720, OPUS.Main.OpusBuild.General)]
         public void Update1720()
         {
             DM.CreateSP("SelectNewCustomerNoImport");
             DM.CreateSP("SelectNewCustomerNo");
         }
 
-        [OpusDB(1721, OpusAppVer.Opus62, 1721, OpusBuild.AnyBuild)]
+        [OpusDB(1721, OpusAppVer.Opus62, 1721, OPUS.Main.OpusBuild.General)]
         public void Update1721()
         {
             DM.CreateSP("InsertRecallImport");
         }
 
-        [OpusDB(1722, OpusAppVer.Opus70, 1722, OpusBuild.AnyBuild)]
+        [OpusDB(1722, OpusAppVer.Opus70, 1722, OPUS.Main.OpusBuild.General)]
         public void Update1722()
         {
             // Every index that touches Journal.Status is dropped before the column type changes,
@@ -433,7 +433,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1723, OpusAppVer.Opus70, 1723, OpusBuild.AnyBuild)]
+        [OpusDB(1723, OpusAppVer.Opus70, 1723, OPUS.Main.OpusBuild.General)]
         public void Update1723()
         {
             int affected = 0;
@@ -441,7 +441,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLScalar("UPDATE InsuranceRatesNo SET Rate = 393 WHERE (PriceList_GUID = 'd9f4f480-ccff-4fc2-80d9-f4694f893fc1') AND (Insurance_GUID = '73e6c9d4-f74a-457f-bba0-a2e4a093fa96')", ref affected, ref errmsg);
         }
 
-        [OpusDB(1724, OpusAppVer.Opus70, 1724, OpusBuild.AnyBuild)]
+        [OpusDB(1724, OpusAppVer.Opus70, 1724, OPUS.Main.OpusBuild.General)]
         public void Update1724()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CommunicationTemplate", "TemplateFormat")) { DM.CreateField("CommunicationTemplate", "TemplateFormat"); }
@@ -457,7 +457,7 @@ namespace OPUS.DataAccess
             DM.DeleteField("DentalRecordCommunicationItem", "CommunicationContent");
         }
 
-        [OpusDB(1725, OpusAppVer.Opus70, 1725, OpusBuild.AnyBuild)]
+        [OpusDB(1725, OpusAppVer.Opus70, 1725, OPUS.Main.OpusBuild.General)]
         public void Update1725()
         {
 
@@ -482,7 +482,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1726, OpusAppVer.Opus70, 1726, OpusBuild.AnyBuild)]
+        [OpusDB(1726, OpusAppVer.Opus70, 1726, OPUS.Main.OpusBuild.General)]
         public void Update1726()
         {
             /* legger til nye innstillinger */
@@ -498,7 +498,7 @@ namespace OPUS.DataAccess
             DM.RefreshViews();
         }
 
-        [OpusDB(1727, OpusAppVer.Opus70, 1727, OpusBuild.AnyBuild)]
+        [OpusDB(1727, OpusAppVer.Opus70, 1727, OPUS.Main.OpusBuild.General)]
         public void Update1727()
         {
 
@@ -529,7 +529,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1728, OpusAppVer.Opus70, 1728, OpusBuild.AnyBuild)]
+        [OpusDB(1728, OpusAppVer.Opus70, 1728, OPUS.Main.OpusBuild.General)]
         public void Update1728()
         {
             if (DM.ObjectExist(ObjectType.Table, "DentalRecordFileItem", "DentalRecordFileItem"))
@@ -549,7 +549,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1729, OpusAppVer.Opus70, 1729, OpusBuild.AnyBuild)]
+        [OpusDB(1729, OpusAppVer.Opus70, 1729, OPUS.Main.OpusBuild.General)]
         public void Update1729()
         {
             // Each macro table is created only when it is missing.
@@ -558,19 +558,19 @@ namespace OPUS.DataAccess
             if (!DM.ObjectExist(ObjectType.Table, "lnkTreatmentMakroTreatmentList", "lnkTreatmentMakroTreatmentList")) { DM.CreateTable("lnkTreatmentMakroTreatmentList"); }
         }
 
-        [OpusDB(1730, OpusAppVer.Opus62, 1730, OpusBuild.AnyBuild)]
+        [OpusDB(1730, OpusAppVer.Opus62, 1730, OPUS.Main.OpusBuild.General)]
         public void Update1730()
         {
 
         }
 
-        [OpusDB(1731, OpusAppVer.Opus62, 1731, OpusBuild.AnyBuild)]
+        [OpusDB(1731, OpusAppVer.Opus62, 1731, OPUS.Main.OpusBuild.General)]
         public void Update1731()
         {
             DM.RunConvert("Convert6511_FixMovedPreblocks");
         }
 
-        [OpusDB(1732, OpusAppVer.Opus62, 1732, OpusBuild.AnyBuild)]
+        [OpusDB(1732, OpusAppVer.Opus62, 1732, OPUS.Main.OpusBuild.General)]
         public void Update1732()
         {
 

@@ -17,7 +17,7 @@ namespace OPUS.DataAccess
         /// Each step carries an OpusDB attribute whose two Int16 values both equal the number in
         /// the method name. Keep them in step with the name when a step is added.
         /// </summary>
-        [OpusDB((Int16)1757, OpusAppVer.Opus70, (Int16)1757, OpusBuild.Release)]
+        [OpusDB((Int16)1757, OpusAppVer.Opus70, (Int16)1757, OPUS.Main.OpusBuild.General)]
         public void Update1757()
         {
             // The column is added only where the table already exists. On a database without
@@ -29,7 +29,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB((Int16)1758, OpusAppVer.Opus70, (Int16)1758, OpusBuild.Release)]
+        [OpusDB((Int16)1758, OpusAppVer.Opus70, (Int16)1758, OPUS.Main.OpusBuild.General)]
         public void Update1758()
         {
             // ItemCode rows 110 to 114 and TreatmentCode rows 114 to 118 are refreshed. The same
@@ -47,7 +47,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((Int16)1759, OpusAppVer.Opus70, (Int16)1759, OpusBuild.Release)]
+        [OpusDB((Int16)1759, OpusAppVer.Opus70, (Int16)1759, OPUS.Main.OpusBuild.General)]
         public void Update1759()
         {
             // Each view is built before its report source is pointed at it, so the stored command
@@ -66,7 +66,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("INSERT into PivotGridReportSource ([PivotGridReportSourceGUID],[DataSourceName],[DataSourcetype],[ColumnMappingXML],[ParameterType],[CommandTSQL]) VALUES('2C837B18-7495-4357-9AE4-EF8374200B2A', 'PivotBooking' ,1, null, 1, 'SELECT * FROM PivotBooking WHERE BookingStart Between @StartDate AND @Enddate or @StartDate is null  ')");
         }
 
-        [OpusDB((Int16)1762, OpusAppVer.Opus70, (Int16)1762, OpusBuild.Release)]
+        [OpusDB((Int16)1762, OpusAppVer.Opus70, (Int16)1762, OPUS.Main.OpusBuild.General)]
         public void Update1762()
         {
 
@@ -93,13 +93,13 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(strSql1.ToString());
         }
 
-        [OpusDB((Int16)1763, OpusAppVer.Opus70, (Int16)1763, OpusBuild.Release)]
+        [OpusDB((Int16)1763, OpusAppVer.Opus70, (Int16)1763, OPUS.Main.OpusBuild.General)]
         public void Update1763()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.Note, true);
         }
 
-        [OpusDB((Int16)1764, OpusAppVer.Opus70, (Int16)1764, OpusBuild.Release)]
+        [OpusDB((Int16)1764, OpusAppVer.Opus70, (Int16)1764, OPUS.Main.OpusBuild.General)]
         public void Update1764()
         {
             // ExecuteOrder is ensured first, so the foreign key added below has its table in
@@ -116,7 +116,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB((Int16)1765, OpusAppVer.Opus70, (Int16)1765, OpusBuild.Release)]
+        [OpusDB((Int16)1765, OpusAppVer.Opus70, (Int16)1765, OPUS.Main.OpusBuild.General)]
         public void Update1765()
         {             
             StringBuilder strSql1 = new StringBuilder();
@@ -138,14 +138,14 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(strSql1.ToString());
         }
 
-        [OpusDB((Int16)1766, OpusAppVer.Opus70, (Int16)1766, OpusBuild.Release)]
+        [OpusDB((Int16)1766, OpusAppVer.Opus70, (Int16)1766, OPUS.Main.OpusBuild.General)]
         public void Update1766()
         {            
             DM.CreateView("GhostBooking");
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB((Int16)1767, OpusAppVer.Opus70, (Int16)1767, OpusBuild.Release)]
+        [OpusDB((Int16)1767, OpusAppVer.Opus70, (Int16)1767, OPUS.Main.OpusBuild.General)]
         public void Update1767()
         {            
             // Dropping PrescriptionItem discards all its rows.
@@ -157,13 +157,13 @@ namespace OPUS.DataAccess
             DM.CreateTable("PredefinedPrescriptions");
         }
 
-        [OpusDB((Int16)1768, OpusAppVer.Opus70, (Int16)1768, OpusBuild.Release)]
+        [OpusDB((Int16)1768, OpusAppVer.Opus70, (Int16)1768, OPUS.Main.OpusBuild.General)]
         public void Update1768()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.Note, true);
         }
 
-        [OpusDB((Int16)1769, OpusAppVer.Opus70, (Int16)1769, OpusBuild.Release)]
+        [OpusDB((Int16)1769, OpusAppVer.Opus70, (Int16)1769, OPUS.Main.OpusBuild.General)]
         public void Update1769()
         {
             //Remove donwload of PivotPayment
@@ -186,7 +186,7 @@ namespace OPUS.DataAccess
             DM.CreateView("PivotBooking");
         }
 
-        [OpusDB((Int16)1770, OpusAppVer.Opus70, (Int16)1770, OpusBuild.Release)]
+        [OpusDB((Int16)1770, OpusAppVer.Opus70, (Int16)1770, OPUS.Main.OpusBuild.General)]
         public void Update1770()
         {            
             // Deleting and recreating the column discards its current values. The column is
@@ -209,7 +209,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("PredefinedPrescriptions", "DentalRecord_ID");
         }
 
-        [OpusDB((Int16)1771, OpusAppVer.Opus70, (Int16)1771, OpusBuild.Release)]
+        [OpusDB((Int16)1771, OpusAppVer.Opus70, (Int16)1771, OPUS.Main.OpusBuild.General)]
         public void Update1771()
         {
             //Set dateformat for British English in Pivot grid
@@ -230,7 +230,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((Int16)1772, OpusAppVer.Opus62, (Int16)1772, OpusBuild.Release)]
+        [OpusDB((Int16)1772, OpusAppVer.Opus62, (Int16)1772, OPUS.Main.OpusBuild.General)]
         public void Update1772()
         {            
             // Both columns become varchar(400). Making either one smaller later would not fit
@@ -239,7 +239,7 @@ namespace OPUS.DataAccess
             DM.UpdateField("SMSText", "Text", FieldType.opVarchar, 400);
         }
 
-        [OpusDB((Int16)1773, OpusAppVer.Opus70, (Int16)1773, OpusBuild.Release)]
+        [OpusDB((Int16)1773, OpusAppVer.Opus70, (Int16)1773, OPUS.Main.OpusBuild.General)]
         public void Update1773()
         {
             // The table is dropped and created again whenever it exists. Every predefined
@@ -250,7 +250,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("PredefinedPrescriptions");
         }
 
-        [OpusDB((Int16)1774, OpusAppVer.Opus70, (Int16)1774, OpusBuild.Release)]
+        [OpusDB((Int16)1774, OpusAppVer.Opus70, (Int16)1774, OPUS.Main.OpusBuild.General)]
         public void Update1774()
         {
             if (!DM.ObjectExist(ObjectType.Table, "TeacherActor", "TeacherActor"))
@@ -262,14 +262,14 @@ namespace OPUS.DataAccess
                 
         }
 
-        [OpusDB((Int16)1775, OpusAppVer.Opus70, (Int16)1775, OpusBuild.Release)]
+        [OpusDB((Int16)1775, OpusAppVer.Opus70, (Int16)1775, OPUS.Main.OpusBuild.General)]
         public void Update1775()
         {
             if (!DM.ObjectExist(ObjectType.Column, "WorkerGroup", "EmployeeType"))
                 DM.CreateField("WorkerGroup", "EmployeeType");
         }
 
-        [OpusDB((Int16)1776, OpusAppVer.Opus70, (Int16)1776, OpusBuild.Release)]
+        [OpusDB((Int16)1776, OpusAppVer.Opus70, (Int16)1776, OPUS.Main.OpusBuild.General)]
         public void Update1776()
         {
             // StudentActor comes from Update1774, so this step has to run after it.
@@ -282,18 +282,18 @@ namespace OPUS.DataAccess
                 DM.CreateField("EmployeeActor", "WorkerGroup_ID");
         }
 
-        [OpusDB((Int16)1777, OpusAppVer.Opus70, (Int16)1777, OpusBuild.Release)]
+        [OpusDB((Int16)1777, OpusAppVer.Opus70, (Int16)1777, OPUS.Main.OpusBuild.General)]
         public void Update1777()
         { 
             //Excluded from OPUS 70
         }
 
-        [OpusDB((Int16)1778, OpusAppVer.Opus70, (Int16)1778, OpusBuild.Release)]
+        [OpusDB((Int16)1778, OpusAppVer.Opus70, (Int16)1778, OPUS.Main.OpusBuild.General)]
         public void Update1778()
         {
         }
 
-        [OpusDB((Int16)1780, OpusAppVer.Opus62, (Int16)1780, OpusBuild.Release)]
+        [OpusDB((Int16)1780, OpusAppVer.Opus62, (Int16)1780, OPUS.Main.OpusBuild.General)]
         public void Update1780()
         {
             DM.CreateView("BookingFromToday");
@@ -301,19 +301,19 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((Int16)1781, OpusAppVer.Opus62, (Int16)1781, OpusBuild.Release)]
+        [OpusDB((Int16)1781, OpusAppVer.Opus62, (Int16)1781, OPUS.Main.OpusBuild.General)]
         public void Update1781()
         { 
             //Excluded from Opus 70
         }
         #region Update - MyDental   
 
-        [OpusDB((Int16)1782, OpusAppVer.Opus70, (Int16)1782, OpusBuild.Release)]
+        [OpusDB((Int16)1782, OpusAppVer.Opus70, (Int16)1782, OPUS.Main.OpusBuild.General)]
         public void Update1782()
         {
         }
 
-        [OpusDB((Int16)1783, OpusAppVer.Opus70, (Int16)1783, OpusBuild.Release)]
+        [OpusDB((Int16)1783, OpusAppVer.Opus70, (Int16)1783, OPUS.Main.OpusBuild.General)]
         public void Update1783()
         {
             DM.CreateSP("InsertEnterprise");
@@ -324,60 +324,60 @@ namespace OPUS.DataAccess
             DM.CreateView("Business");
         }
 
-        [OpusDB((Int16)1784, OpusAppVer.Opus70, (Int16)1784, OpusBuild.Release)]
+        [OpusDB((Int16)1784, OpusAppVer.Opus70, (Int16)1784, OPUS.Main.OpusBuild.General)]
         public void Update1784()
         {
         }
         #endregion Update - MyDental
 
         #region Opus62Update
-        [OpusDB((Int16)1785, OpusAppVer.Opus70, (Int16)1785, OpusBuild.Release)]
+        [OpusDB((Int16)1785, OpusAppVer.Opus70, (Int16)1785, OPUS.Main.OpusBuild.General)]
         public void Update1785()
         {
         }
 
-        [OpusDB((Int16)1786, OpusAppVer.Opus70, (Int16)1786, OpusBuild.Release)]
+        [OpusDB((Int16)1786, OpusAppVer.Opus70, (Int16)1786, OPUS.Main.OpusBuild.General)]
         public void Update1786()
         {
             DM.CreateSP("SelectMainDataControlFiller");
         }
 
-        [OpusDB((Int16)1787, OpusAppVer.Opus62, (Int16)1787, OpusBuild.Release)]
+        [OpusDB((Int16)1787, OpusAppVer.Opus62, (Int16)1787, OPUS.Main.OpusBuild.General)]
         public void Update1787()
         { 
             //Excluded from OPUS 70
         }
 
-        [OpusDB((Int16)1788, OpusAppVer.Opus70, (Int16)1788, OpusBuild.Release)]
+        [OpusDB((Int16)1788, OpusAppVer.Opus70, (Int16)1788, OPUS.Main.OpusBuild.General)]
         public void Update1788()
         {
             DM.CreateSP("SelectMainDataControlFiller");
         }
 
-        [OpusDB((Int16)1789, OpusAppVer.Opus62, (Int16)1789, OpusBuild.Release)]
+        [OpusDB((Int16)1789, OpusAppVer.Opus62, (Int16)1789, OPUS.Main.OpusBuild.General)]
         public void Update1789()
         {
             //Excluded from OPUS 70
         }
 
-        [OpusDB((Int16)1790, OpusAppVer.Opus70, (Int16)1790, OpusBuild.Release)]
+        [OpusDB((Int16)1790, OpusAppVer.Opus70, (Int16)1790, OPUS.Main.OpusBuild.General)]
         public void Update1790()
         {
             DM.CreateSP("UpdatePatient");
         }
 
-        [OpusDB((Int16)1791, OpusAppVer.Opus70, (Int16)1791, OpusBuild.Release)]
+        [OpusDB((Int16)1791, OpusAppVer.Opus70, (Int16)1791, OPUS.Main.OpusBuild.General)]
         public void Update1791()
         {
         }
 
-        [OpusDB((Int16)1792, OpusAppVer.Opus62, (Int16)1792, OpusBuild.Release)]
+        [OpusDB((Int16)1792, OpusAppVer.Opus62, (Int16)1792, OPUS.Main.OpusBuild.General)]
         public void Update1792()
         {
             //Excluded from OPUS 70
         }
 
-        [OpusDB((Int16)1793, OpusAppVer.Opus70, (Int16)1793, OpusBuild.Release)]
+        [OpusDB((Int16)1793, OpusAppVer.Opus70, (Int16)1793, OPUS.Main.OpusBuild.General)]
         public void Update1793()
         {
             int result = 0;
@@ -396,7 +396,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLScalar("sp_refreshview Patient ", ref result, ref errMsg);
         }
 
-        [OpusDB((Int16)1794, OpusAppVer.Opus70, (Int16)1794, OpusBuild.Release)]
+        [OpusDB((Int16)1794, OpusAppVer.Opus70, (Int16)1794, OPUS.Main.OpusBuild.General)]
         public void Update1794()
         {
             // Each Resource column is checked on its own, so a database that already has one of
@@ -410,7 +410,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectEmployeeResourceByEmployeeID");
             
         }
-        [OpusDB((Int16)1795, OpusAppVer.Opus70, (Int16)1795, OpusBuild.Release)]
+        [OpusDB((Int16)1795, OpusAppVer.Opus70, (Int16)1795, OPUS.Main.OpusBuild.General)]
         public void Update1795()
         {
             DM.CreateView("EmployeeSimple");
@@ -424,19 +424,19 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertEmployee"); 
         }
 
-        [OpusDB((Int16)1796, OpusAppVer.Opus70, (Int16)1796, OpusBuild.Release)]
+        [OpusDB((Int16)1796, OpusAppVer.Opus70, (Int16)1796, OPUS.Main.OpusBuild.General)]
         public void Update1796()
         {
             DM.CreateSP("SelectEmployeeList"); 
         }
 
-        [OpusDB((Int16)1797, OpusAppVer.Opus70, (Int16)1797, OpusBuild.Release)]
+        [OpusDB((Int16)1797, OpusAppVer.Opus70, (Int16)1797, OPUS.Main.OpusBuild.General)]
         public void Update1797()
         {
             DM.CreateSP("UpdatePatient"); 
         }
         
-        [OpusDB((Int16)1798, OpusAppVer.Opus70, (Int16)1798, OpusBuild.Release)]
+        [OpusDB((Int16)1798, OpusAppVer.Opus70, (Int16)1798, OPUS.Main.OpusBuild.General)]
         public void Update1798()
         {
             // MessageCentral may already exist. Update1811 repeats the same guarded create before
@@ -445,7 +445,7 @@ namespace OPUS.DataAccess
                 DM.CreateTable("MessageCentral"); 
         }
 
-        [OpusDB((Int16)1799, OpusAppVer.Opus70, (Int16)1799, OpusBuild.Release)]
+        [OpusDB((Int16)1799, OpusAppVer.Opus70, (Int16)1799, OPUS.Main.OpusBuild.General)]
         public void Update1799()
         {
             // Setting rows 285 and 286 are refreshed the same way as the ItemCode rows in 1758 and
@@ -454,7 +454,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 286, true);
         }
  
-        [OpusDB((Int16)1800, OpusAppVer.Opus70, (Int16)1800, OpusBuild.Release)]
+        [OpusDB((Int16)1800, OpusAppVer.Opus70, (Int16)1800, OPUS.Main.OpusBuild.General)]
         public void Update1800()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"], 110, true);
@@ -463,24 +463,24 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"], 113, true);
         }
 
-        [OpusDB((Int16)1801, OpusAppVer.Opus70, (Int16)1801, OpusBuild.Patch)]
+        [OpusDB((Int16)1801, OpusAppVer.Opus70, (Int16)1801, OPUS.Main.OpusBuild.General)]
         public void Update1801()
         {
             //Excluded from OPUS 7.0
         }
 
-        [OpusDB((Int16)1802, OpusAppVer.Opus70, (Int16)1802, OpusBuild.Release)]
+        [OpusDB((Int16)1802, OpusAppVer.Opus70, (Int16)1802, OPUS.Main.OpusBuild.General)]
         public void Update1802()
         {
         }
 
-        [OpusDB((Int16)1803, OpusAppVer.Opus70, (Int16)1803, OpusBuild.Release)]
+        [OpusDB((Int16)1803, OpusAppVer.Opus70, (Int16)1803, OPUS.Main.OpusBuild.General)]
         public void Update1803()
         {
             DM.CreateSP("SelectPeriodontalDeepestPocketByPatientID");
         }
 
-        [OpusDB((Int16)1804, OpusAppVer.Opus70, (Int16)1804, OpusBuild.Release)]
+        [OpusDB((Int16)1804, OpusAppVer.Opus70, (Int16)1804, OPUS.Main.OpusBuild.General)]
         public void Update1804()
         {
             //Employee
@@ -500,7 +500,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectGhostBookingByID");
         }
 
-        [OpusDB((Int16)1805, OpusAppVer.Opus62, (Int16)1805, OpusBuild.Release)]
+        [OpusDB((Int16)1805, OpusAppVer.Opus62, (Int16)1805, OPUS.Main.OpusBuild.General)]
         public void Update1805()
         {
             // As in 1757, the column is added only where the table exists. Databases without
@@ -510,14 +510,14 @@ namespace OPUS.DataAccess
                     DM.CreateField("RegExternalService", "ProxyAddress"); 
         }
 
-        [OpusDB((Int16)1806, OpusAppVer.Opus71, (Int16)1806, OpusBuild.Release)]
+        [OpusDB((Int16)1806, OpusAppVer.Opus71, (Int16)1806, OPUS.Main.OpusBuild.General)]
         public void Update1806()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.Enterprise, true);
         }
 
         //Reference price cleaning
-        [OpusDB((Int16)1807, OpusAppVer.Opus70, (Int16)1807, OpusBuild.Release)]
+        [OpusDB((Int16)1807, OpusAppVer.Opus70, (Int16)1807, OPUS.Main.OpusBuild.General)]
         public void Update1807()
         {
 
@@ -538,18 +538,18 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE SeReferencePriceList SET Conditions = 'E.7 Inom två år efter slutförande av åtgärd 420 är åtgärd 420 inte ersättningsberättigande för samma tandposition." + Environment.NewLine + Environment.NewLine + "E.2 Begränsning implantatstödd protetik (a)" + Environment.NewLine + "Under en ersättningsperiod ersätts högst se implantat (åtgärd 420) eller sex implantatkronor(åtgärd 852 eller 890) i överkäken och fyra implantat eller fyra implantatkronor i underkäken i helt eller partiellt tandlös käke." + Environment.NewLine + "' WHERE SeReferencePriceListGUID = '{9F9DF72F-6A97-42D8-B70E-AA4B6823D257}'", ref result, ref errMsg);
         }
 
-        [OpusDB((Int16)1808, OpusAppVer.Opus71, (Int16)1808, OpusBuild.Release)]
+        [OpusDB((Int16)1808, OpusAppVer.Opus71, (Int16)1808, OPUS.Main.OpusBuild.General)]
         public void Update1808()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.OpusFleetApplicationSettings, true);
         }
 
-        [OpusDB((Int16)1809, OpusAppVer.Opus71, (Int16)1809, OpusBuild.Release)]
+        [OpusDB((Int16)1809, OpusAppVer.Opus71, (Int16)1809, OPUS.Main.OpusBuild.General)]
         public void Update1809()
         {
         }
 
-        [OpusDB((Int16)1810, OpusAppVer.Opus71, (Int16)1810, OpusBuild.Release)]
+        [OpusDB((Int16)1810, OpusAppVer.Opus71, (Int16)1810, OPUS.Main.OpusBuild.General)]
         public void Update1810()
         {
             // The guardian columns are added only where Announcement exists. Each one is checked
@@ -571,7 +571,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB((Int16)1811, OpusAppVer.Opus70, (Int16)1811, OpusBuild.Release)]
+        [OpusDB((Int16)1811, OpusAppVer.Opus70, (Int16)1811, OPUS.Main.OpusBuild.General)]
         public void Update1811()
         {
             // The table is ensured before its columns are checked, so every column check below
@@ -592,7 +592,7 @@ namespace OPUS.DataAccess
 
         #region Recall tag
 
-        [OpusDB((Int16)1812, OpusAppVer.Opus71, (Int16)1812, OpusBuild.Release)]
+        [OpusDB((Int16)1812, OpusAppVer.Opus71, (Int16)1812, OPUS.Main.OpusBuild.General)]
         public void Update1812()
         {
             //Tag in recall

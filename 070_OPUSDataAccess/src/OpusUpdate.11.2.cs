@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// Changes Insertghostbooking so that it inserts a base row and a ghost row inside one
         /// transaction and then returns the new ghost.
         /// </summary>
-        [OpusDB(1968, OpusAppVer.Opus70, 1968, OpusBuild.All)]
+        [OpusDB(1968, OpusAppVer.Opus70, 1968, OPUS.Main.OpusBuild.General)]
         public void Update1968()
         {
             // The procedure text is built line by line and sent to the server as one ALTER

@@ -7,19 +7,17 @@ using OPUS.BusinessLogic;
 
 namespace OPUS.DataAccess
 {
-    internal class OpusUpdate
+    internal partial class OpusUpdate
     {
-        private IDM DM { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
-        [OpusDB(1733, OpusAppVer.Opus62, 1733, OpusBuild.AllBuilds)]
+        [OpusDB(1733, OpusAppVer.Opus62, 1733, OPUS.Main.OpusBuild.General)]
         public void Update1733()
         {
             DM.CreateSP("SelectNewCustomerNo");
         }
 
         
-        [OpusDB(1734, OpusAppVer.Opus62, 1734, OpusBuild.AllBuilds)]
+        [OpusDB(1734, OpusAppVer.Opus62, 1734, OPUS.Main.OpusBuild.General)]
         public void Update1734()
         {
             Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -28,26 +26,26 @@ namespace OPUS.DataAccess
 
 
 
-        [OpusDB(1735, OpusAppVer.Opus62, 1735, OpusBuild.AllBuilds)]
+        [OpusDB(1735, OpusAppVer.Opus62, 1735, OPUS.Main.OpusBuild.General)]
         public void Update1735()
         {
             Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
             r.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.Search);            
         }
 
-        [OpusDB(1736, OpusAppVer.Opus62, 1736, OpusBuild.AllBuilds)]
+        [OpusDB(1736, OpusAppVer.Opus62, 1736, OPUS.Main.OpusBuild.General)]
         public void Update1736()
         {
             Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
             r.SpecialFunctionUpdateNoBehForm();
         }
 
-        [OpusDB(1737, OpusAppVer.Opus62, 1737, OpusBuild.AllBuilds)]
+        [OpusDB(1737, OpusAppVer.Opus62, 1737, OPUS.Main.OpusBuild.General)]
         public void Update1737()
         {
         }
 
-        [OpusDB(1738, OpusAppVer.Opus62, 1738, OpusBuild.AllBuilds)]
+        [OpusDB(1738, OpusAppVer.Opus62, 1738, OPUS.Main.OpusBuild.General)]
         public void Update1738()
         {
             // These predefined settings are added or refreshed; step 1789 applies the same values
@@ -58,7 +56,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 284, true);
         }
 
-        [OpusDB(1739, OpusAppVer.Opus62, 1739, OpusBuild.AllBuilds)]
+        [OpusDB(1739, OpusAppVer.Opus62, 1739, OPUS.Main.OpusBuild.General)]
         public void Update1739()
         {
 
@@ -95,7 +93,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1740, OpusAppVer.Opus70, 1740, OpusBuild.AllBuilds)]
+        [OpusDB(1740, OpusAppVer.Opus70, 1740, OPUS.Main.OpusBuild.General)]
         public void Update1740()
         {
             if (DM.ObjectExist(ObjectType.Table, "lnkTreatmentMakroTreatment", "lnkTreatmentMakroTreatment"))
@@ -116,7 +114,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.TreatmentMakroPriceListV.GetHashCode(), true);
         }
 
-        [OpusDB(1741, OpusAppVer.Opus62, 1741, OpusBuild.AllBuilds)]
+        [OpusDB(1741, OpusAppVer.Opus62, 1741, OPUS.Main.OpusBuild.General)]
         public void Update1741()
         {
             if (!DM.ObjectExist(ObjectType.StoredProcedure, "UpdateCustomerNoImport", "UpdateCustomerNoImport"))
@@ -125,7 +123,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1742, OpusAppVer.Opus70, 1742, OpusBuild.AllBuilds)]
+        [OpusDB(1742, OpusAppVer.Opus70, 1742, OPUS.Main.OpusBuild.General)]
         public void Update1742()
         {
             if (!DM.ObjectExist(ObjectType.Table, "ExportedInvoiceBatch", "ExportedInvoiceBatch"))
@@ -149,7 +147,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1743, OpusAppVer.Opus62, 1743, OpusBuild.AllBuilds)]
+        [OpusDB(1743, OpusAppVer.Opus62, 1743, OPUS.Main.OpusBuild.General)]
         public void Update1743()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EconomySettingActor", "ExportInvoicesForAllBussines"))
@@ -180,7 +178,7 @@ namespace OPUS.DataAccess
             DM.CreateView("Business");
         }
 
-        [OpusDB(1744, OpusAppVer.Opus70, 1744, OpusBuild.AllBuilds)]
+        [OpusDB(1744, OpusAppVer.Opus70, 1744, OPUS.Main.OpusBuild.General)]
         public void Update1744()
         {
 
@@ -200,17 +198,17 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1745, OpusAppVer.Opus70, 1745, OpusBuild.AllBuilds)]
+        [OpusDB(1745, OpusAppVer.Opus70, 1745, OPUS.Main.OpusBuild.General)]
         public void Update1745()
         {
         }
 
-        [OpusDB(1746, OpusAppVer.Opus70, 1746, OpusBuild.AllBuilds)]
+        [OpusDB(1746, OpusAppVer.Opus70, 1746, OPUS.Main.OpusBuild.General)]
         public void Update1746()
         {
         }
 
-        [OpusDB(1747, OpusAppVer.Opus70, 1747, OpusBuild.AllBuilds)]
+        [OpusDB(1747, OpusAppVer.Opus70, 1747, OPUS.Main.OpusBuild.General)]
         public void Update1747()
         {
             if (!DM.ObjectExist(ObjectType.Column, "ExportedInvoices", "StatusBeforeExport"))
@@ -219,7 +217,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1748, OpusAppVer.Opus70, 1748, OpusBuild.AllBuilds)]
+        [OpusDB(1748, OpusAppVer.Opus70, 1748, OPUS.Main.OpusBuild.General)]
         public void Update1748()
         {
             if (DM.ObjectExist(ObjectType.Table, "ExportedInvoices", "ExportedInvoices"))
@@ -233,13 +231,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1749, OpusAppVer.Opus70, 1749, OpusBuild.AllBuilds)]
+        [OpusDB(1749, OpusAppVer.Opus70, 1749, OPUS.Main.OpusBuild.General)]
         public void Update1749()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.InvoiceBatch.GetHashCode(), true);
         }
 
-        [OpusDB(1750, OpusAppVer.Opus70, 1750, OpusBuild.AllBuilds)]
+        [OpusDB(1750, OpusAppVer.Opus70, 1750, OPUS.Main.OpusBuild.General)]
         public void Update1750()
         {
             if (DM.ObjectExist(ObjectType.Column, "ExportedInvoiceBatch", "User"))
@@ -253,7 +251,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1751, OpusAppVer.Opus70, 1751, OpusBuild.AllBuilds)]
+        [OpusDB(1751, OpusAppVer.Opus70, 1751, OPUS.Main.OpusBuild.General)]
         public void Update1751()
         {
             if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "ExportedInvoiceBatchCount"))
@@ -267,22 +265,22 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1752, OpusAppVer.Opus70, 1752, OpusBuild.AllBuilds)]
+        [OpusDB(1752, OpusAppVer.Opus70, 1752, OPUS.Main.OpusBuild.General)]
         public void Update1752()
         {
         }
 
-        [OpusDB(1753, OpusAppVer.Opus70, 1753, OpusBuild.AllBuilds)]
+        [OpusDB(1753, OpusAppVer.Opus70, 1753, OPUS.Main.OpusBuild.General)]
         public void Update1753()
         {
         }
 
-        [OpusDB(1754, OpusAppVer.Opus70, 1754, OpusBuild.AllBuilds)]
+        [OpusDB(1754, OpusAppVer.Opus70, 1754, OPUS.Main.OpusBuild.General)]
         public void Update1754()
         {
         }
 
-        [OpusDB(1755, OpusAppVer.Opus70, 1755, OpusBuild.AllBuilds)]
+        [OpusDB(1755, OpusAppVer.Opus70, 1755, OPUS.Main.OpusBuild.General)]
         public void Update1755()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 280, true);
@@ -294,12 +292,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(@"update WorkPeriod SET Business_ID = (Select top 1 Business_ID from lnkEmployeeBusiness where lnkEmployeeBusiness.Employee_ID = WorkPeriod.Employee_ID) WHERE Business_ID is null OR Business_ID = 0");
         }
 
-        [OpusDB(1756, OpusAppVer.Opus70, 1756, OpusBuild.AllBuilds)]
+        [OpusDB(1756, OpusAppVer.Opus70, 1756, OPUS.Main.OpusBuild.General)]
         public void Update1756()
         {
         }
 
-        [OpusDB(1757, OpusAppVer.Opus70, 1757, OpusBuild.AllBuilds)]
+        [OpusDB(1757, OpusAppVer.Opus70, 1757, OPUS.Main.OpusBuild.General)]
         public void Update1757()
         {
             // Both checks are needed, because adding a field to a missing table would fail.
@@ -309,7 +307,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1758, OpusAppVer.Opus70, 1758, OpusBuild.AllBuilds)]
+        [OpusDB(1758, OpusAppVer.Opus70, 1758, OPUS.Main.OpusBuild.General)]
         public void Update1758()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"], 110, true);
@@ -325,7 +323,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 118, true);
         }
 
-        [OpusDB(1759, OpusAppVer.Opus70, 1759, OpusBuild.AllBuilds)]
+        [OpusDB(1759, OpusAppVer.Opus70, 1759, OPUS.Main.OpusBuild.General)]
         public void Update1759()
         {
             DM.CreateView("PivotEconomy");
@@ -344,18 +342,18 @@ namespace OPUS.DataAccess
 
 
 
-        [OpusDB(1762, OpusAppVer.Opus70, 1762, OpusBuild.AllBuilds)]
+        [OpusDB(1762, OpusAppVer.Opus70, 1762, OPUS.Main.OpusBuild.General)]
         public void Update1762()
         {
         }
 
-        [OpusDB(1763, OpusAppVer.Opus70, 1763, OpusBuild.AllBuilds)]
+        [OpusDB(1763, OpusAppVer.Opus70, 1763, OPUS.Main.OpusBuild.General)]
         public void Update1763()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.TreatmentMakroPriceListV.GetHashCode(), true);
         }
 
-        [OpusDB(1764, OpusAppVer.Opus70, 1764, OpusBuild.AllBuilds)]
+        [OpusDB(1764, OpusAppVer.Opus70, 1764, OPUS.Main.OpusBuild.General)]
         public void Update1764()
         {
             if (!DM.ObjectExist(ObjectType.Table, "ExecuteOrder", "ExecuteOrder"))
@@ -372,19 +370,19 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1765, OpusAppVer.Opus70, 1765, OpusBuild.AllBuilds)]
+        [OpusDB(1765, OpusAppVer.Opus70, 1765, OPUS.Main.OpusBuild.General)]
         public void Update1765()
         {
         }
 
-        [OpusDB(1766, OpusAppVer.Opus70, 1766, OpusBuild.AllBuilds)]
+        [OpusDB(1766, OpusAppVer.Opus70, 1766, OPUS.Main.OpusBuild.General)]
         public void Update1766()
         {
             DM.CreateView("GhostBooking");
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1767, OpusAppVer.Opus70, 1767, OpusBuild.AllBuilds)]
+        [OpusDB(1767, OpusAppVer.Opus70, 1767, OPUS.Main.OpusBuild.General)]
         public void Update1767()
         {
             if (DM.ObjectExist(ObjectType.Table, "PrescriptionItem", "PrescriptionItem"))
@@ -398,13 +396,13 @@ namespace OPUS.DataAccess
             DM.CreateTable("PredefinedPrescriptions");
         }
 
-        [OpusDB(1768, OpusAppVer.Opus70, 1768, OpusBuild.AllBuilds)]
+        [OpusDB(1768, OpusAppVer.Opus70, 1768, OPUS.Main.OpusBuild.General)]
         public void Update1768()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.TreatmentMakroPriceListV.GetHashCode(), true);
         }
 
-        [OpusDB(1769, OpusAppVer.Opus70, 1769, OpusBuild.AllBuilds)]
+        [OpusDB(1769, OpusAppVer.Opus70, 1769, OPUS.Main.OpusBuild.General)]
         public void Update1769()
         {
             // Report rows that point at the source are deleted before the source itself, so no
@@ -426,7 +424,7 @@ namespace OPUS.DataAccess
             DM.CreateView("PivotBooking");
         }
 
-        [OpusDB(1770, OpusAppVer.Opus70, 1770, OpusBuild.AllBuilds)]
+        [OpusDB(1770, OpusAppVer.Opus70, 1770, OPUS.Main.OpusBuild.General)]
         public void Update1770()
         {
 
@@ -450,7 +448,7 @@ namespace OPUS.DataAccess
             }        
         }
 
-        [OpusDB(1771, OpusAppVer.Opus70, 1771, OpusBuild.AllBuilds)]
+        [OpusDB(1771, OpusAppVer.Opus70, 1771, OPUS.Main.OpusBuild.General)]
         public void Update1771()
         {
             // The doubled quotes inside the verbatim string become plain double quotes in the SQL
@@ -469,14 +467,14 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(@"UPDATE PivotGridReportSource SET ColumnMappingXML ='" + Staticvalues.PivotBooking_NO() + "' WHERE PivotGridReportSourceGUID = '2C837B18-7495-4357-9AE4-EF8374200B2A' ");
         }
 
-        [OpusDB(1772, OpusAppVer.Opus62, 1772, OpusBuild.AllBuilds)]
+        [OpusDB(1772, OpusAppVer.Opus62, 1772, OPUS.Main.OpusBuild.General)]
         public void Update1772()
         {
             DM.UpdateField("SMS", "Message", FieldType.opVarchar, (short)400);
             DM.UpdateField("SMSText", "Text", FieldType.opVarchar, (short)400);
         }
 
-        [OpusDB(1773, OpusAppVer.Opus70, 1773, OpusBuild.AllBuilds)]
+        [OpusDB(1773, OpusAppVer.Opus70, 1773, OPUS.Main.OpusBuild.General)]
         public void Update1773()
         {
             if (DM.ObjectExist(ObjectType.Table, "PredefinedPrescriptions", "PredefinedPrescriptions"))
@@ -489,7 +487,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("PredefinedPrescriptions");
 		}
 
-        [OpusDB(1774, OpusAppVer.Opus70, 1774, OpusBuild.AllBuilds)]
+        [OpusDB(1774, OpusAppVer.Opus70, 1774, OPUS.Main.OpusBuild.General)]
         public void Update1774()
         {
 
@@ -504,7 +502,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1775, OpusAppVer.Opus70, 1775, OpusBuild.AllBuilds)]
+        [OpusDB(1775, OpusAppVer.Opus70, 1775, OPUS.Main.OpusBuild.General)]
         public void Update1775()
         {
             if (!DM.ObjectExist(ObjectType.Column, "WorkerGroup", "EmployeeType"))
@@ -513,7 +511,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1776, OpusAppVer.Opus70, 1776, OpusBuild.AllBuilds)]
+        [OpusDB(1776, OpusAppVer.Opus70, 1776, OPUS.Main.OpusBuild.General)]
         public void Update1776()
         {
             if (!DM.ObjectExist(ObjectType.Column, "StudentActor", "Class"))
@@ -528,13 +526,13 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1777, OpusAppVer.Opus70, 1777, OpusBuild.AllBuilds)]
+        [OpusDB(1777, OpusAppVer.Opus70, 1777, OPUS.Main.OpusBuild.General)]
         public void Update1777()
         {
 
         }
 
-        [OpusDB(1778, OpusAppVer.Opus70, 1778, OpusBuild.AllBuilds)]
+        [OpusDB(1778, OpusAppVer.Opus70, 1778, OPUS.Main.OpusBuild.General)]
         public void Update1778()
         {
             int rcode = 0;
@@ -566,20 +564,20 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1780, OpusAppVer.Opus62, 1780, OpusBuild.AllBuilds)]
+        [OpusDB(1780, OpusAppVer.Opus62, 1780, OPUS.Main.OpusBuild.General)]
         public void Update1780()
         {
             DM.CreateView("BookingFromToday");
             DM.CreateView("PeriodFromToday");
         }
 
-        [OpusDB(1781, OpusAppVer.Opus62, 1781, OpusBuild.AllBuilds)]
+        [OpusDB(1781, OpusAppVer.Opus62, 1781, OPUS.Main.OpusBuild.General)]
         public void Update1781()
         {
         }
 
 
-        [OpusDB(1782, OpusAppVer.Opus70, 1782, OpusBuild.AllBuilds)]
+        [OpusDB(1782, OpusAppVer.Opus70, 1782, OPUS.Main.OpusBuild.General)]
         public void Update1782()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MainActor", "HasDNumber"))
@@ -600,7 +598,7 @@ namespace OPUS.DataAccess
             DM.RefreshViews();
         }
 
-        [OpusDB(1783, OpusAppVer.Opus70, 1783, OpusBuild.AllBuilds)]
+        [OpusDB(1783, OpusAppVer.Opus70, 1783, OPUS.Main.OpusBuild.General)]
         public void Update1783()
         {
             DM.CreateSP("InsertEnterprise");
@@ -611,7 +609,7 @@ namespace OPUS.DataAccess
             DM.CreateView("Business");
         }
 
-        [OpusDB(1784, OpusAppVer.Opus70, 1784, OpusBuild.AllBuilds)]
+        [OpusDB(1784, OpusAppVer.Opus70, 1784, OPUS.Main.OpusBuild.General)]
         public void Update1784()
         {
             int rcode = 0;
@@ -632,7 +630,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1785, OpusAppVer.Opus70, 1785, OpusBuild.AllBuilds)]
+        [OpusDB(1785, OpusAppVer.Opus70, 1785, OPUS.Main.OpusBuild.General)]
         public void Update1785()
         {
             int rcode = 0;
@@ -661,26 +659,26 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1786, OpusAppVer.Opus70, 1786, OpusBuild.AllBuilds)]
+        [OpusDB(1786, OpusAppVer.Opus70, 1786, OPUS.Main.OpusBuild.General)]
         public void Update1786()
         {
             DM.CreateSP("SelectMainDataControlFiller");
         }
 
-        [OpusDB(1787, OpusAppVer.Opus62, 1787, OpusBuild.AllBuilds)]
+        [OpusDB(1787, OpusAppVer.Opus62, 1787, OPUS.Main.OpusBuild.General)]
         public void Update1787()
         {
             Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
             r.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.Search);
         }
 
-        [OpusDB(1788, OpusAppVer.Opus70, 1788, OpusBuild.AllBuilds)]
+        [OpusDB(1788, OpusAppVer.Opus70, 1788, OPUS.Main.OpusBuild.General)]
         public void Update1788()
         {
             DM.CreateSP("SelectMainDataControlFiller");
         }
 
-        [OpusDB(1789, OpusAppVer.Opus62, 1789, OpusBuild.AllBuilds)]
+        [OpusDB(1789, OpusAppVer.Opus62, 1789, OPUS.Main.OpusBuild.General)]
         public void Update1789()
         {
 
@@ -721,7 +719,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 284, true);
         }
 
-        [OpusDB(1790, OpusAppVer.Opus70, 1790, OpusBuild.AllBuilds)]
+        [OpusDB(1790, OpusAppVer.Opus70, 1790, OPUS.Main.OpusBuild.General)]
         public void Update1790()
         {
             DM.CreateSP("UpdatePatient");

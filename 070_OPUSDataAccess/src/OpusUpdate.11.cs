@@ -18,7 +18,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ensure that all replacements have been made
         /// </summary>
-        [OpusDB(1813, OpusAppVer.Opus70, 1813, OpusBuild.AllBuilds)]
+        [OpusDB(1813, OpusAppVer.Opus70, 1813, OPUS.Main.OpusBuild.General)]
         public void Update1813()
         {
             try
@@ -107,20 +107,20 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1814, OpusAppVer.Opus71, 1814, OpusBuild.AllBuilds)]
+        [OpusDB(1814, OpusAppVer.Opus71, 1814, OPUS.Main.OpusBuild.General)]
         public void Update1814()
         {
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB(1815, OpusAppVer.Opus70, 1815, OpusBuild.AllBuilds)]
+        [OpusDB(1815, OpusAppVer.Opus70, 1815, OPUS.Main.OpusBuild.General)]
         public void Update1815()
         {
             // Sets standard wrapper path for BBS
             DM.RunConvert("Convert7050UpdateBBSWrapperPath");
         }
 
-        [OpusDB(1816, OpusAppVer.Opus70, 1816, OpusBuild.AllBuilds)]
+        [OpusDB(1816, OpusAppVer.Opus70, 1816, OPUS.Main.OpusBuild.General)]
         public void Update1816()
         {
            
@@ -129,13 +129,13 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update of todaylist - splitted patientStatus and attends
         /// </summary>
-        [OpusDB(1817, OpusAppVer.Opus70, 1817, OpusBuild.AllBuilds)]
+        [OpusDB(1817, OpusAppVer.Opus70, 1817, OPUS.Main.OpusBuild.General)]
         public void Update1817()
         {
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB(1818, OpusAppVer.Opus70, 1818, OpusBuild.AllBuilds)]
+        [OpusDB(1818, OpusAppVer.Opus70, 1818, OPUS.Main.OpusBuild.General)]
         public void Update1818()
         {
             //New field in MessageCentral - RemittancePriority
@@ -148,7 +148,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Waitlist category
         /// </summary>
-        [OpusDB(1819, OpusAppVer.Opus71, 1819, OpusBuild.AllBuilds)]
+        [OpusDB(1819, OpusAppVer.Opus71, 1819, OPUS.Main.OpusBuild.General)]
         public void Update1819()
         {
             if (!DM.ObjectExist(ObjectType.Table, "WaitinglistCategory", "WaitinglistCategory"))
@@ -185,7 +185,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1820, OpusAppVer.Opus71, 1820, OpusBuild.AllBuilds)]
+        [OpusDB(1820, OpusAppVer.Opus71, 1820, OPUS.Main.OpusBuild.General)]
         public void Update1820()
         {
             DM.CreateView("GhostBooking");
@@ -193,7 +193,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateGhostBooking");
         }
 
-        [OpusDB(1821, OpusAppVer.Opus71, 1821, OpusBuild.AllBuilds)]
+        [OpusDB(1821, OpusAppVer.Opus71, 1821, OPUS.Main.OpusBuild.General)]
         public void Update1821()
         {
             if (DM.ObjectExist(ObjectType.Table, "ExternalService", "ExternalService"))
@@ -202,13 +202,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1822, OpusAppVer.Opus71, 1822, OpusBuild.AllBuilds)]
+        [OpusDB(1822, OpusAppVer.Opus71, 1822, OPUS.Main.OpusBuild.General)]
         public void Update1822()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1823, OpusAppVer.Opus71, 1823, OpusBuild.AllBuilds)]
+        [OpusDB(1823, OpusAppVer.Opus71, 1823, OPUS.Main.OpusBuild.General)]
         public void Update1823()
         {
             if (!DM.ObjectExist(ObjectType.Table, "SePediatricResponsibility", "SePediatricResponsibility"))
@@ -220,7 +220,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create inactivating trigger for SePediatricResponsibility
         /// </summary>
-        [OpusDB(1824, OpusAppVer.Opus71, 1824, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1824, OpusAppVer.Opus71, 1824, OPUS.Main.OpusBuild.General)]
         public void Update1824()
         {
             StringBuilder dropTriggerSql = new StringBuilder();
@@ -246,7 +246,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1825, OpusAppVer.Opus71, 1825, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1825, OpusAppVer.Opus71, 1825, OPUS.Main.OpusBuild.General)]
         public void Update1825()
         {
         }
@@ -254,7 +254,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// New field in MessageCentral for remittance response status
         /// </summary>
-        [OpusDB(1826, OpusAppVer.Opus70, 1826, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1826, OpusAppVer.Opus70, 1826, OPUS.Main.OpusBuild.General)]
         public void Update1826()
         {
             //New field in MessageCentral - RemittanceResponseStatus
@@ -267,7 +267,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create trigger that makes sure there is only one listing per period and listing criteria
         /// </summary>
-        [OpusDB(1827, OpusAppVer.Opus71, 1827, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1827, OpusAppVer.Opus71, 1827, OPUS.Main.OpusBuild.General)]
         public void Update1827()
         {
 
@@ -320,7 +320,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1828, OpusAppVer.Opus70, 1828, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1828, OpusAppVer.Opus70, 1828, OPUS.Main.OpusBuild.General)]
         public void Update1828()
         {
             //New field in MessageCentral - DialogueStatus
@@ -330,7 +330,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1829, OpusAppVer.Opus71, 1829, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1829, OpusAppVer.Opus71, 1829, OPUS.Main.OpusBuild.General)]
         public void Update1829()
         {
             // SePediatricResponsibility - New field ChangedCode
@@ -391,13 +391,13 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(createTriggerSql.ToString());
         }
 
-        [OpusDB(1830, OpusAppVer.Opus71, 1830, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1830, OpusAppVer.Opus71, 1830, OPUS.Main.OpusBuild.General)]
         public void Update1830()
         {
             DM.CreateSP("Createpedstatistics");
         }
 
-        [OpusDB(1831, OpusAppVer.Opus71, 1831, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1831, OpusAppVer.Opus71, 1831, OPUS.Main.OpusBuild.General)]
         public void Update1831()
         {
             //New field in RegExternalService - ExternalOrderId
@@ -416,14 +416,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1832, OpusAppVer.Opus71, 1832, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1832, OpusAppVer.Opus71, 1832, OPUS.Main.OpusBuild.General)]
         public void Update1832()
         {
             DM.CreateSP("InsertRecall");
             DM.CreateSP("UpdateRecall");
         }
 
-        [OpusDB(1833, OpusAppVer.Opus71, 1833, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1833, OpusAppVer.Opus71, 1833, OPUS.Main.OpusBuild.General)]
         public void Update1833()
         {
             DM.CreateSP("InsertBusiness");
@@ -435,18 +435,18 @@ namespace OPUS.DataAccess
         /// <summary>
         /// ---- Obsolete ---
         /// </summary>
-        [OpusDB(1834, OpusAppVer.Opus70, 1834, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1834, OpusAppVer.Opus70, 1834, OPUS.Main.OpusBuild.General)]
         public void Update1834()
         {
             DM.CreateSP("InsertGhostBooking");
         }
 
-        [OpusDB(1835, OpusAppVer.Opus71, 1835, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1835, OpusAppVer.Opus71, 1835, OPUS.Main.OpusBuild.General)]
         public void Update1835()
         {
         }
 
-        [OpusDB(1836, OpusAppVer.Opus71, 1836, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1836, OpusAppVer.Opus71, 1836, OPUS.Main.OpusBuild.General)]
         public void Update1836()
         {
             DM.CreateSP("Createpedstatistics");
@@ -455,7 +455,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create primary key on AuditId in audit table
         /// </summary>
-        [OpusDB(1837, OpusAppVer.Opus70, 1837, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1837, OpusAppVer.Opus70, 1837, OPUS.Main.OpusBuild.General)]
         public void Update1837()
         {
             if (!DM.ObjectExist(ObjectType.Index, "Audit", "PK_Audit"))
@@ -469,7 +469,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1838, OpusAppVer.Opus71, 1838, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1838, OpusAppVer.Opus71, 1838, OPUS.Main.OpusBuild.General)]
         public void Update1838()
         {
 
@@ -494,7 +494,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1839, OpusAppVer.Opus70, 1839, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1839, OpusAppVer.Opus70, 1839, OPUS.Main.OpusBuild.General)]
         /// <summary>
         /// Lengthen xml message field in the communication table
         /// </summary>
@@ -510,13 +510,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1840, OpusAppVer.Opus71, 1840, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1840, OpusAppVer.Opus71, 1840, OPUS.Main.OpusBuild.General)]
         public void Update1840()
         {
             DM.CreateSP("Createpedstatistics");
         }
 
-        [OpusDB(1841, OpusAppVer.Opus70, 1841, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1841, OpusAppVer.Opus70, 1841, OPUS.Main.OpusBuild.General)]
         public void Update1841()
         {
             //New field in MessageCentral - Record_ID
@@ -526,26 +526,26 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1842, OpusAppVer.Opus71, 1842, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1842, OpusAppVer.Opus71, 1842, OPUS.Main.OpusBuild.General)]
         public void Update1842()
         {
             DM.CreateSP("Createpedstatistics");
         }
 
-        [OpusDB(1843, OpusAppVer.Opus71, 1843, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1843, OpusAppVer.Opus71, 1843, OPUS.Main.OpusBuild.General)]
         public void Update1843()
         {
             DM.CreateSP("InsertRecall");
             DM.CreateSP("UpdateRecall");
         }
 
-        [OpusDB(1844, OpusAppVer.Opus71, 1844, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1844, OpusAppVer.Opus71, 1844, OPUS.Main.OpusBuild.General)]
         public void Update1844()
         {
             DM.CreateSP("Createpedstatistics");
         }
 
-        [OpusDB(1845, OpusAppVer.Opus71, 1845, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1845, OpusAppVer.Opus71, 1845, OPUS.Main.OpusBuild.General)]
         public void Update1845()
         {
             //New field in MessageCentral - TimeRequestStatus
@@ -555,7 +555,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1846, OpusAppVer.Opus70, 1846, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1846, OpusAppVer.Opus70, 1846, OPUS.Main.OpusBuild.General)]
         public void Update1846()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "User_ID")) 
@@ -594,12 +594,12 @@ namespace OPUS.DataAccess
         }
 
         // Obsolete 
-        [OpusDB(1847, OpusAppVer.Opus70, 1847, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1847, OpusAppVer.Opus70, 1847, OPUS.Main.OpusBuild.General)]
         public void Update1847()
         {
         }
 
-        [OpusDB(1848, OpusAppVer.Opus70, 1848, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1848, OpusAppVer.Opus70, 1848, OPUS.Main.OpusBuild.General)]
         public void Update1848()
         {
             // Fix economy pivot query
@@ -628,7 +628,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1849, OpusAppVer.Opus70, 1849, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1849, OpusAppVer.Opus70, 1849, OPUS.Main.OpusBuild.General)]
         public void Update1849()
         {
             //Lengthen all fields that should be MAX (API might send large response files as Base64 format)
@@ -642,7 +642,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1850, OpusAppVer.Opus70, 1850, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1850, OpusAppVer.Opus70, 1850, OPUS.Main.OpusBuild.General)]
         public void Update1850()
         {
             this.MSSQLDM.ExecuteSQL(string.Format(@"UPDATE PermissionEntity SET Name = '{0}', Description = '{1}' WHERE PermissionEntityID = 76", 
@@ -650,19 +650,19 @@ namespace OPUS.DataAccess
                 (OPUS.General.Functions.GetRightText(OPUS.DataAccess.Properties.Resources.strEconomy_TransferBusinessEconomics) ?? string.Empty).Replace("'", "''"))); //English
         }
 
-        [OpusDB(1851, OpusAppVer.Opus70, 1851, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1851, OpusAppVer.Opus70, 1851, OPUS.Main.OpusBuild.General)]
         public void Update1851()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1852, OpusAppVer.Opus71, 1852, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1852, OpusAppVer.Opus71, 1852, OPUS.Main.OpusBuild.General)]
         public void Update1852()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1853, OpusAppVer.Opus70, 1853, Main.OpusBuild.AllBuilds)]
+        [OpusDB(1853, OpusAppVer.Opus70, 1853, OPUS.Main.OpusBuild.General)]
         public void Update1853()
         {
             //Delete fields RemittanceAckDeadline and RemittanceResponseDeadline and adding one for both, RemittanceDeadline

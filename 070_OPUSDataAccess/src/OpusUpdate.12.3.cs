@@ -3,9 +3,6 @@ using System.Linq;
 using System.Text;
 using System.Data;
 
-using OPUS.UIControls;
-using OPUS.UICommon;
-using Opus.Sequrity;
 using OPUS.BusinessLogic;
 
 
@@ -238,7 +235,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This step also carries a build requirement in its attribute, unlike its neighbours.
         /// </summary>
-        [OpusDB(1801, OpusAppVer.Opus70, 1801, OpusBuild.Build4)]
+        [OpusDB(1801, OpusAppVer.Opus70, 1801, OPUS.Main.OpusBuild.General)]
         public void Update1801()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],

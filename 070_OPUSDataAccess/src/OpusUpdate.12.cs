@@ -17,7 +17,7 @@ namespace OPUS.DataAccess
 	/// create or drop anything, so a step can meet a database where the object is already there or
 	/// already gone.
 	/// </summary>
-	internal class OpusUpdate
+	internal partial class OpusUpdate
 	{
 
         #region Private Variables
@@ -28,7 +28,7 @@ namespace OPUS.DataAccess
         private IDM DM { get; set; }
         private MSSQLDM MSSQLDM { get; set; }
 
-        [OpusDB(1854, OpusAppVer.Opus70, 1854, OpusBuild.Latest)]
+        [OpusDB(1854, OpusAppVer.Opus70, 1854, OPUS.Main.OpusBuild.General)]
         public void Update1854()
         {
             if (!DM.ObjectExist(ObjectType.Table, "MessageInfo", "MessageInfo"))
@@ -37,7 +37,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1855, OpusAppVer.Opus70, 1855, OpusBuild.Latest)]
+        [OpusDB(1855, OpusAppVer.Opus70, 1855, OPUS.Main.OpusBuild.General)]
         public void Update1855()
         {
             // Only the link rows for resources of ResourceType 2 are removed. The Resource rows
@@ -60,7 +60,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1856, OpusAppVer.Opus71, 1856, OpusBuild.Latest)]
+        [OpusDB(1856, OpusAppVer.Opus71, 1856, OPUS.Main.OpusBuild.General)]
         public void Update1856()
         {
             // The column is added before the views and procedures are rebuilt, so any of them that
@@ -76,20 +76,20 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertEmployee");
         }
 
-        [OpusDB(1857, OpusAppVer.Opus70, 1857, OpusBuild.Latest)]
+        [OpusDB(1857, OpusAppVer.Opus70, 1857, OPUS.Main.OpusBuild.General)]
         public void Update1857()
         {
             // InsertGhostBooking is created again in Update1863 under Opus71.
             DM.CreateSP("InsertGhostBooking");
         }
 
-        [OpusDB(1858, OpusAppVer.Opus71, 1858, OpusBuild.Latest)]
+        [OpusDB(1858, OpusAppVer.Opus71, 1858, OPUS.Main.OpusBuild.General)]
         public void Update1858()
         {
             DM.CreateSP("SelectEmployeeList");
         }
 
-        [OpusDB(1859, OpusAppVer.Opus62, 1859, OpusBuild.Latest)]
+        [OpusDB(1859, OpusAppVer.Opus62, 1859, OPUS.Main.OpusBuild.General)]
         public void Update1859()
         {
             // Builds the text of a stored procedure that merges non-standard HealthField rows
@@ -217,7 +217,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(SQL.ToString());
         }
 
-        [OpusDB(1860, OpusAppVer.Opus70, 1860, OpusBuild.Latest)]
+        [OpusDB(1860, OpusAppVer.Opus70, 1860, OPUS.Main.OpusBuild.General)]
         public void Update1860()
         {
             // Marks the unknown permission group and the listed permission entities as enabled in
@@ -235,13 +235,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.AvailCertSubTypeFilter, true);
         }
 
-        [OpusDB(1861, OpusAppVer.Opus71, 1861, OpusBuild.Latest)]
+        [OpusDB(1861, OpusAppVer.Opus71, 1861, OPUS.Main.OpusBuild.General)]
         public void Update1861()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.AvailableSpecialist, true);
         }
 
-        [OpusDB(1862, OpusAppVer.Opus71, 1862, OpusBuild.Latest)]
+        [OpusDB(1862, OpusAppVer.Opus71, 1862, OPUS.Main.OpusBuild.General)]
         public void Update1862()
         {
             // Alters ICD10.Tekst60N as varchar, with the length and flag arguments passed as 0 and
@@ -249,13 +249,13 @@ namespace OPUS.DataAccess
             DM.UpdateField("ICD10", "Tekst60N", FieldType.opVarchar, 0, true);
         }
 
-        [OpusDB(1863, OpusAppVer.Opus71, 1863, OpusBuild.Latest)]
+        [OpusDB(1863, OpusAppVer.Opus71, 1863, OPUS.Main.OpusBuild.General)]
         public void Update1863()
         {
             DM.CreateSP("InsertGhostBooking");
         }
 
-        [OpusDB(1864, OpusAppVer.Opus71, 1864, OpusBuild.Latest)]
+        [OpusDB(1864, OpusAppVer.Opus71, 1864, OPUS.Main.OpusBuild.General)]
         public void Update1864()
         {
             // FieldName is widened to varchar(300) before the procedures that write HealthField
@@ -265,7 +265,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertHealthField");
         }
 
-        [OpusDB(1865, OpusAppVer.Opus70, 1865, OpusBuild.Latest)]
+        [OpusDB(1865, OpusAppVer.Opus70, 1865, OPUS.Main.OpusBuild.General)]
         public void Update1865()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "MessageRoutingType"))
@@ -277,12 +277,12 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Empty step. Running it changes nothing in the database.
         /// </summary>
-        [OpusDB(1866, OpusAppVer.Opus71, 1866, OpusBuild.Latest)]
+        [OpusDB(1866, OpusAppVer.Opus71, 1866, OPUS.Main.OpusBuild.General)]
         public void Update1866()
         {
         }
 
-        [OpusDB(1867, OpusAppVer.Opus70, 1867, OpusBuild.Latest)]
+        [OpusDB(1867, OpusAppVer.Opus70, 1867, OPUS.Main.OpusBuild.General)]
         public void Update1867()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "Enterprise_ID"))
@@ -294,12 +294,12 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Empty step. Running it changes nothing in the database.
         /// </summary>
-        [OpusDB(1868, OpusAppVer.Opus70, 1868, OpusBuild.Latest)]
+        [OpusDB(1868, OpusAppVer.Opus70, 1868, OPUS.Main.OpusBuild.General)]
         public void Update1868()
         {
         }
 
-        [OpusDB(1869, OpusAppVer.Opus70, 1869, OpusBuild.Latest)]
+        [OpusDB(1869, OpusAppVer.Opus70, 1869, OPUS.Main.OpusBuild.General)]
         public void Update1869()
         {
             // Only HasSamordNumber is guarded. Everything below runs each time the step runs.
@@ -330,7 +330,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertEmployee");
         }
 
-        [OpusDB(1870, OpusAppVer.Opus71, 1870, OpusBuild.Latest)]
+        [OpusDB(1870, OpusAppVer.Opus71, 1870, OPUS.Main.OpusBuild.General)]
         public void Update1870()
         {
             // Repeats Update1869 under Opus71. HasSamordNumber is skipped if it already exists,
@@ -359,7 +359,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertEmployee");
         }
 
-        [OpusDB(1871, OpusAppVer.Opus70, 1871, OpusBuild.Latest)]
+        [OpusDB(1871, OpusAppVer.Opus70, 1871, OPUS.Main.OpusBuild.General)]
         public void Update1871()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "ExternalMessageId"))
@@ -368,7 +368,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1872, OpusAppVer.Opus71, 1872, OpusBuild.Latest)]
+        [OpusDB(1872, OpusAppVer.Opus71, 1872, OPUS.Main.OpusBuild.General)]
         public void Update1872()
         {
             // Adds Preblock.Exported and drops every Preblock and PreblockModel insert, update and
@@ -458,7 +458,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1873, OpusAppVer.Opus71, 1873, OpusBuild.Latest)]
+        [OpusDB(1873, OpusAppVer.Opus71, 1873, OPUS.Main.OpusBuild.General)]
         public void Update1873()
         {
             // The BookingDuration procedures are dropped before the BookingDuration table.
@@ -487,13 +487,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1874, OpusAppVer.Opus70, 1874, OpusBuild.Latest)]
+        [OpusDB(1874, OpusAppVer.Opus70, 1874, OPUS.Main.OpusBuild.General)]
         public void Update1874()
         {
             DM.CreateSP("InsertBookingImport");
         }
 
-        [OpusDB(1875, OpusAppVer.Opus70, 1875, OpusBuild.Latest)]
+        [OpusDB(1875, OpusAppVer.Opus70, 1875, OPUS.Main.OpusBuild.General)]
         public void Update1875()
         {
             // Each column is widened to varchar(150) only if it exists. A missing column is not
@@ -519,14 +519,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1876, OpusAppVer.Opus70, 1876, OpusBuild.Latest)]
+        [OpusDB(1876, OpusAppVer.Opus70, 1876, OPUS.Main.OpusBuild.General)]
         public void Update1876()
         {
             // Enables predefined Setting row 291.
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 291, true);
         }
 
-        [OpusDB(1877, OpusAppVer.Opus70, 1877, OpusBuild.Latest)]
+        [OpusDB(1877, OpusAppVer.Opus70, 1877, OPUS.Main.OpusBuild.General)]
         public void Update1877()
         {
             // Each index is created only if an index of that name is not already on the table.
@@ -548,13 +548,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1878, OpusAppVer.Opus70, 1878, OpusBuild.Latest)]
+        [OpusDB(1878, OpusAppVer.Opus70, 1878, OPUS.Main.OpusBuild.General)]
         public void Update1878()
         {
             DM.CreateSP("SelectPeriodontalDeepestPocketByPatientID");
         }
 
-        [OpusDB(1879, OpusAppVer.Opus71, 1879, OpusBuild.Latest)]
+        [OpusDB(1879, OpusAppVer.Opus71, 1879, OPUS.Main.OpusBuild.General)]
         public void Update1879()
         {
             // The column is added only if MessageCentral lacks it.

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// Turns letter account types into numbers, for example 'A' becomes 1 and 'C' becomes 4,
         /// and only when the Account table exists.
         /// </summary>
-        [OpusDB(1970, OpusAppVer.Opus71, 1970, OpusBuild.All)]
+        [OpusDB(1970, OpusAppVer.Opus71, 1970, OPUS.Main.OpusBuild.General)]
         public void Update1970()
         {
             if (DM.ObjectExist(ObjectType.Table, "Account", "Account"))

@@ -6,27 +6,25 @@ using System.Text;
 
 namespace OPUS.DataAccess
 {
-    internal class OpusUpdate
+    internal partial class OpusUpdate
     {
-        private IDM DM { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
         
          #region  opusUpdate methods
 
-        [OpusDB(1843, OpusAppVer.Opus71, 1843, OpusBuild.Current)]
+        [OpusDB(1843, OpusAppVer.Opus71, 1843, OPUS.Main.OpusBuild.General)]
         public void Update1843()
         {
             DM.CreateSP("InsertRecall");
             DM.CreateSP("UpdateRecall");   
         }
 
-        [OpusDB(1844, OpusAppVer.Opus71, 1844, OpusBuild.Current)]
+        [OpusDB(1844, OpusAppVer.Opus71, 1844, OPUS.Main.OpusBuild.General)]
         public void Update1844()
         {
         }
         
-        [OpusDB(1845, OpusAppVer.Opus71, 1845, OpusBuild.Current)]
+        [OpusDB(1845, OpusAppVer.Opus71, 1845, OPUS.Main.OpusBuild.General)]
         public void Update1845()
         {
             // Each column is created only when missing, so running the step again on a database
@@ -37,7 +35,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1846, OpusAppVer.Opus70, 1846, OpusBuild.Current)]
+        [OpusDB(1846, OpusAppVer.Opus70, 1846, OPUS.Main.OpusBuild.General)]
         public void Update1846()
         {
             // The four ID columns are added before the foreign keys below, because each key needs
@@ -84,7 +82,7 @@ namespace OPUS.DataAccess
             }
         }
         
-        [OpusDB(1847, OpusAppVer.Opus70, 1847, OpusBuild.Current)]
+        [OpusDB(1847, OpusAppVer.Opus70, 1847, OPUS.Main.OpusBuild.General)]
         public void Update1847()
         {
             StringBuilder sbSQL = new StringBuilder();
@@ -102,7 +100,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sbSQL.ToString());
         }
 
-        [OpusDB(1848, OpusAppVer.Opus70, 1848, OpusBuild.Current)]
+        [OpusDB(1848, OpusAppVer.Opus70, 1848, OPUS.Main.OpusBuild.General)]
         public void Update1848()
         {
             // SET LANGUAGE inside the stored command fixes the session's date format, so
@@ -120,7 +118,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE PivotGridReportSource SET ColumnMappingXML ='"+ Staticvalues.PivotBooking_NO() +"' WHERE PivotGridReportSourceGUID = '2C837B18-7495-4357-9AE4-EF8374200B2A' ");
         }
 
-        [OpusDB(1849, OpusAppVer.Opus70, 1849, OpusBuild.Current)]
+        [OpusDB(1849, OpusAppVer.Opus70, 1849, OPUS.Main.OpusBuild.General)]
         public void Update1849()
         {
             // Databases without the column get it created. Where it already exists, its definition
@@ -135,24 +133,24 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1850, OpusAppVer.Opus70, 1850, OpusBuild.Current)]
+        [OpusDB(1850, OpusAppVer.Opus70, 1850, OPUS.Main.OpusBuild.General)]
         public void Update1850()
         {
         }
 
-        [OpusDB(1851, OpusAppVer.Opus70, 1851, OpusBuild.Current)]
+        [OpusDB(1851, OpusAppVer.Opus70, 1851, OPUS.Main.OpusBuild.General)]
         public void Update1851()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1852, OpusAppVer.Opus71, 1852, OpusBuild.Current)]
+        [OpusDB(1852, OpusAppVer.Opus71, 1852, OPUS.Main.OpusBuild.General)]
         public void Update1852()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1853, OpusAppVer.Opus70, 1853, OpusBuild.Current)]
+        [OpusDB(1853, OpusAppVer.Opus70, 1853, OPUS.Main.OpusBuild.General)]
         public void Update1853()
         {
             // The two old deadline columns are dropped and replaced by the single
@@ -173,7 +171,7 @@ namespace OPUS.DataAccess
             }
         }
        
-        [OpusDB(1854, OpusAppVer.Opus70, 1854, OpusBuild.Current)]
+        [OpusDB(1854, OpusAppVer.Opus70, 1854, OPUS.Main.OpusBuild.General)]
         public void Update1854()
         {
             // The table is created only when it does not exist, so an existing MessageInfo table
@@ -184,7 +182,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1855, OpusAppVer.Opus70, 1855, OpusBuild.Current)]
+        [OpusDB(1855, OpusAppVer.Opus70, 1855, OPUS.Main.OpusBuild.General)]
         public void Update1855()
         {
             // Deletes employee and planner links to resources of type 2 before the procedures
@@ -208,7 +206,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1856, OpusAppVer.Opus71, 1856, OpusBuild.Current)]
+        [OpusDB(1856, OpusAppVer.Opus71, 1856, OPUS.Main.OpusBuild.General)]
         public void Update1856()
         {
             // The new column has to exist before the views and procedures below are created from
@@ -226,20 +224,20 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertEmployee");
         }
 
-        [OpusDB(1857, OpusAppVer.Opus70, 1857, OpusBuild.Current)]
+        [OpusDB(1857, OpusAppVer.Opus70, 1857, OPUS.Main.OpusBuild.General)]
         public void Update1857()
         {
             DM.CreateSP("InsertGhostBooking");
         }
 
-        [OpusDB(1858, OpusAppVer.Opus71, 1858, OpusBuild.Current)]
+        [OpusDB(1858, OpusAppVer.Opus71, 1858, OPUS.Main.OpusBuild.General)]
         public void Update1858()
         {
             DM.CreateSP("SelectEmployeeList");
             
         }
 
-        [OpusDB(1859, OpusAppVer.Opus62, 1859, OpusBuild.Current)]
+        [OpusDB(1859, OpusAppVer.Opus62, 1859, OPUS.Main.OpusBuild.General)]
         public void Update1859()
         { 
             StringBuilder sbSQL = new StringBuilder();
@@ -369,7 +367,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sbSQL.ToString());
         }
         
-        [OpusDB(1860, OpusAppVer.Opus70, 1860, OpusBuild.Current)]
+        [OpusDB(1860, OpusAppVer.Opus70, 1860, OPUS.Main.OpusBuild.General)]
         public void Update1860()
         {
             // Registers the student journal permission group and each of its entities from the
@@ -387,13 +385,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)OPUS.Main.Entity.Administration_Settings_StudentJournal_Templates_TimeReport, true);
         }
 
-        [OpusDB(1861, OpusAppVer.Opus71, 1861, OpusBuild.Current)]
+        [OpusDB(1861, OpusAppVer.Opus71, 1861, OPUS.Main.OpusBuild.General)]
         public void Update1861()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)OPUS.Main.Entity.StudentJournal_Research, true);
         }
         
-        [OpusDB(1862, OpusAppVer.Opus71, 1862, OpusBuild.Current)]
+        [OpusDB(1862, OpusAppVer.Opus71, 1862, OPUS.Main.OpusBuild.General)]
         public void Update1862()
         {
             // Changes the column type of Tekst60N through UpdateField, with the same arguments
@@ -401,13 +399,13 @@ namespace OPUS.DataAccess
             DM.UpdateField("ICD10", "Tekst60N", FieldType.opVarchar, 0, true);
         }
 
-        [OpusDB(1863, OpusAppVer.Opus71, 1863, OpusBuild.Current)]
+        [OpusDB(1863, OpusAppVer.Opus71, 1863, OPUS.Main.OpusBuild.General)]
         public void Update1863()
         {
             DM.CreateSP("InsertGhostBooking");
         }
 
-        [OpusDB(1864, OpusAppVer.Opus71, 1864, OpusBuild.Current)]
+        [OpusDB(1864, OpusAppVer.Opus71, 1864, OPUS.Main.OpusBuild.General)]
         public void Update1864()
         {
             // The column is widened to 300 before both procedures are created, so their parameter
@@ -417,7 +415,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertHealthField");
         }
 
-        [OpusDB(1865, OpusAppVer.Opus70, 1865, OpusBuild.Current)]
+        [OpusDB(1865, OpusAppVer.Opus70, 1865, OPUS.Main.OpusBuild.General)]
         public void Update1865()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "MessageRoutingType"))
@@ -426,14 +424,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1866, OpusAppVer.Opus71, (short)1866, OpusBuild.Current)]
+        [OpusDB(1866, OpusAppVer.Opus71, (short)1866, OPUS.Main.OpusBuild.General)]
         public void Update1866()
         {
             // Fixed text for the permission with ID 145. The text is stored in Norwegian.
             MSSQLDM.ExecuteSQL(@"UPDATE PermissionEntity SET Name='Tilgang til å signere og godkjenne student journal', Description='Tilgang til å signere og godkjenne student journallinjer' WHERE PermissionEntityID=145");
         }
         
-        [OpusDB(1867, OpusAppVer.Opus70, 1867, OpusBuild.Current)]
+        [OpusDB(1867, OpusAppVer.Opus70, 1867, OPUS.Main.OpusBuild.General)]
         public void Update1867()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "Enterprise_ID"))
@@ -442,7 +440,7 @@ namespace OPUS.DataAccess
             }
         }
         
-        [OpusDB(1868, OpusAppVer.Opus70, 1868, OpusBuild.Current)]
+        [OpusDB(1868, OpusAppVer.Opus70, 1868, OPUS.Main.OpusBuild.General)]
         public void Update1868()
         {
             // Supply uses the culture and login info of this connection, so its changes go to the
@@ -452,17 +450,17 @@ namespace OPUS.DataAccess
             spSupply.SpecialFunctionUpdateNoBehForm();
         }
 
-        [OpusDB(1869, OpusAppVer.Opus70, 1869, OpusBuild.Current)]
+        [OpusDB(1869, OpusAppVer.Opus70, 1869, OPUS.Main.OpusBuild.General)]
         public void Update1869()
         {
         }
 
-        [OpusDB(1870, OpusAppVer.Opus71, 1870, OpusBuild.Current)]
+        [OpusDB(1870, OpusAppVer.Opus71, 1870, OPUS.Main.OpusBuild.General)]
         public void Update1870()
         {
         }
 
-        [OpusDB(1871, OpusAppVer.Opus70, 1871, OpusBuild.Current)]
+        [OpusDB(1871, OpusAppVer.Opus70, 1871, OPUS.Main.OpusBuild.General)]
         public void Update1871()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "ExternalMessageId"))
@@ -471,7 +469,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1872, OpusAppVer.Opus71, 1872, OpusBuild.Current)]
+        [OpusDB(1872, OpusAppVer.Opus71, 1872, OPUS.Main.OpusBuild.General)]
         public void Update1872()
         {
             // Preblock gets its new column first. The preblock and preblock model procedures below
@@ -573,7 +571,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1873, OpusAppVer.Opus71, 1873, OpusBuild.Current)]
+        [OpusDB(1873, OpusAppVer.Opus71, 1873, OPUS.Main.OpusBuild.General)]
         public void Update1873()
         {
             // The procedures that use BookingDuration are dropped before the table itself.
@@ -604,13 +602,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1874, OpusAppVer.Opus70, 1874, OpusBuild.Current)]
+        [OpusDB(1874, OpusAppVer.Opus70, 1874, OPUS.Main.OpusBuild.General)]
         public void Update1874()
         {
             DM.CreateSP("InsertBookingImport");
         }
         
-        [OpusDB(1875, OpusAppVer.Opus70, 1875, OpusBuild.Current)]
+        [OpusDB(1875, OpusAppVer.Opus70, 1875, OPUS.Main.OpusBuild.General)]
         public void Update1875()
         {
             //Vi ska öka storleken på namn i messagecentral till 150. Allt lagrar vi som nvarchar så dubbelt upp ska inne vara problem för fbess
@@ -635,14 +633,14 @@ namespace OPUS.DataAccess
             }
         }
         
-        [OpusDB(1876, OpusAppVer.Opus70, 1876, OpusBuild.Current)]
+        [OpusDB(1876, OpusAppVer.Opus70, 1876, OPUS.Main.OpusBuild.General)]
         public void Update1876()
         {
             // Registers predefined setting 291.
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 291, true);
         }
         
-        [OpusDB(1877, OpusAppVer.Opus70, 1877, OpusBuild.Current)]
+        [OpusDB(1877, OpusAppVer.Opus70, 1877, OPUS.Main.OpusBuild.General)]
         public void Update1877()
         {
             // Each index is created only when no index of that name exists on the table.
@@ -667,13 +665,13 @@ namespace OPUS.DataAccess
             }
         }
         
-        [OpusDB(1878, OpusAppVer.Opus70, 1878, OpusBuild.Current)]
+        [OpusDB(1878, OpusAppVer.Opus70, 1878, OPUS.Main.OpusBuild.General)]
         public void Update1878()
         {
             DM.CreateSP("SelectPeriodontalDeepestPocketByPatientID");
         }
 
-        [OpusDB(1879, OpusAppVer.Opus71, 1879, OpusBuild.Current)]
+        [OpusDB(1879, OpusAppVer.Opus71, 1879, OPUS.Main.OpusBuild.General)]
         public void Update1879()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "TimeBookingStatus"))

@@ -17,13 +17,13 @@ namespace OPUS.DataAccess
     /// before creating or dropping it, so the step can run on databases where the object is already
     /// in the target state.
     /// </summary>
-    internal class OpusUpdate
+    internal partial class OpusUpdate
     {
         private IDM DM { get; set; }
         private DBFetcher DBFetcher { get; set; }
         private MSSQLDM MSSQLDM { get; set; }
 
-        [OpusDB(1881, OpusAppVer.Opus70, 1881, OpusBuild.All)]
+        [OpusDB(1881, OpusAppVer.Opus70, 1881, OPUS.Main.OpusBuild.General)]
         public void Update1881()
         {
             // The mapping XML is placed inside single quotes, so its text becomes part of the SQL
@@ -34,30 +34,30 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(strSQL);
         }
 
-        [OpusDB(1882, OpusAppVer.Opus70, 1882, OpusBuild.All)]
+        [OpusDB(1882, OpusAppVer.Opus70, 1882, OPUS.Main.OpusBuild.General)]
         public void Update1882()
         {
         }
 
-        [OpusDB(1883, OpusAppVer.Opus70, 1883, OpusBuild.All)]
+        [OpusDB(1883, OpusAppVer.Opus70, 1883, OPUS.Main.OpusBuild.General)]
         public void Update1883()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1884, OpusAppVer.Opus71, 1884, OpusBuild.All)]
+        [OpusDB(1884, OpusAppVer.Opus71, 1884, OPUS.Main.OpusBuild.General)]
         public void Update1884()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1885, OpusAppVer.Opus70, 1885, OpusBuild.All)]
+        [OpusDB(1885, OpusAppVer.Opus70, 1885, OPUS.Main.OpusBuild.General)]
         public void Update1885()
         {
             MSSQLDM.ExecuteSQL("ALTER TABLE Treatment ALTER COLUMN PrintoutText VARCHAR(300)");
         }
 
-        [OpusDB(1886, OpusAppVer.Opus71, 1886, OpusBuild.All)]
+        [OpusDB(1886, OpusAppVer.Opus71, 1886, OPUS.Main.OpusBuild.General)]
         public void Update1886()
         {
             // Phone's foreign keys, including the one to PhoneType, go before any table is
@@ -140,46 +140,46 @@ namespace OPUS.DataAccess
                 DM.DeleteTable("ContactActor");
         }
 
-        [OpusDB(1887, OpusAppVer.Opus70, 1887, OpusBuild.All)]
+        [OpusDB(1887, OpusAppVer.Opus70, 1887, OPUS.Main.OpusBuild.General)]
         public void Update1887()
         {
             DM.CreateView(OpusView.PivotEconomy);
             DM.CreateView(OpusView.PivotDental);
         }
 
-        [OpusDB(1888, OpusAppVer.Opus70, 1888, OpusBuild.All)]
+        [OpusDB(1888, OpusAppVer.Opus70, 1888, OPUS.Main.OpusBuild.General)]
         public void Update1888()
         {
             string strSQL = "UPDATE PivotGridReportSource set DataSourceName = N'"
-                + Functions.GetRightText(Resources.frmPivotReport_PivotPatient + "'" +
+                + OPUS.General.Functions.GetRightText(Resources.frmPivotReport_PivotPatient + "'" +
                 "WHERE PivotGridReportSourceGUID = '56DE0811-F681-48B6-8D76-1B3F68BE05B1' "); 
             MSSQLDM.ExecuteSQL(strSQL);
 
             strSQL = "UPDATE PivotGridReportSource set DataSourceName = N'"
-                            + Functions.GetRightText(Resources.frmPivotReport_PivotEconomy + "'" +
+                            + OPUS.General.Functions.GetRightText(Resources.frmPivotReport_PivotEconomy + "'" +
             "WHERE PivotGridReportSourceGUID = '34EF725B-D4F9-4B4F-96D7-EB891A88F4AA' "); 
                
             MSSQLDM.ExecuteSQL(strSQL);
 
             strSQL = "UPDATE PivotGridReportSource set DataSourceName = N'"
-                            + Functions.GetRightText(Resources.frmPivotReport_PivotDental + "'" +
+                            + OPUS.General.Functions.GetRightText(Resources.frmPivotReport_PivotDental + "'" +
             "WHERE PivotGridReportSourceGUID = '01DDF3E0-D855-4243-8947-294C65349961' "); 
 
             MSSQLDM.ExecuteSQL(strSQL);
 
             strSQL = "UPDATE PivotGridReportSource set DataSourceName = N'"
-                           + Functions.GetRightText(Resources.frmPivotReport_PivotBooking + "'" +
+                           + OPUS.General.Functions.GetRightText(Resources.frmPivotReport_PivotBooking + "'" +
            "WHERE PivotGridReportSourceGUID = '2C837B18-7495-4357-9AE4-EF8374200B2A' ");
 
             MSSQLDM.ExecuteSQL(strSQL);
         }
 
-        [OpusDB(1889, OpusAppVer.Opus70, 1889, OpusBuild.All)]
+        [OpusDB(1889, OpusAppVer.Opus70, 1889, OPUS.Main.OpusBuild.General)]
         public void Update1889()
         {
         }
 
-        [OpusDB(1890, OpusAppVer.Opus70, 1890, OpusBuild.All)]
+        [OpusDB(1890, OpusAppVer.Opus70, 1890, OPUS.Main.OpusBuild.General)]
         public void Update1890()
         {
 
@@ -205,19 +205,19 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1891, OpusAppVer.Opus70, 1891, OpusBuild.All)]
+        [OpusDB(1891, OpusAppVer.Opus70, 1891, OPUS.Main.OpusBuild.General)]
         public void Update1891()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "CCOnly"))
                 DM.CreateField("MessageCentral", "CCOnly");
         }
 
-        [OpusDB(1892, OpusAppVer.Opus70, 1892, OpusBuild.All)]
+        [OpusDB(1892, OpusAppVer.Opus70, 1892, OPUS.Main.OpusBuild.General)]
         public void Update1892()
         {
         }
 
-        [OpusDB(1893, OpusAppVer.Opus70, 1893, OpusBuild.All)]
+        [OpusDB(1893, OpusAppVer.Opus70, 1893, OPUS.Main.OpusBuild.General)]
         public void Update1893()
         {
             if (!DM.ObjectExist(ObjectType.Table, "INI", "INI"))
@@ -233,71 +233,71 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("IF ((SELECT Count(ID) FROM Audit) IN (0)) INSERT INTO Audit (TimeStamp, ClientId, SessionID, LoginID, TypeID, EventID, SeverityID, Comment, WorkerID, CompanyID, PatientID, TableID, RecordID, CodeID) VALUES (GETDATE(), 0,1,1,1,0,0,'Started Audit',0,0,0,0,0,0)");
         }
 
-        [OpusDB(1894, OpusAppVer.Opus71, 1894, OpusBuild.All)]
+        [OpusDB(1894, OpusAppVer.Opus71, 1894, OPUS.Main.OpusBuild.General)]
         public void Update1894()
         {
         }
 
-        [OpusDB(1895, OpusAppVer.Opus70, 1895, OpusBuild.All)]
+        [OpusDB(1895, OpusAppVer.Opus70, 1895, OPUS.Main.OpusBuild.General)]
         public void Update1895()
         {
             DM.CreateSP("InsertRecordTextView");
             DM.CreateSP("UpdateRecordTextView");
         }
 
-        [OpusDB(1896, OpusAppVer.Opus70, 1896, OpusBuild.All)]
+        [OpusDB(1896, OpusAppVer.Opus70, 1896, OPUS.Main.OpusBuild.General)]
         public void Update1896()
         {
             MSSQLDM.ExecuteSQL("ALTER TABLE Journal ALTER COLUMN UtskTekst VARCHAR(300)");
         }
 
-        [OpusDB(1897, OpusAppVer.Opus70, 1897, OpusBuild.All)]
+        [OpusDB(1897, OpusAppVer.Opus70, 1897, OPUS.Main.OpusBuild.General)]
         public void Update1897()
         {
             DM.CreateView(OpusView.PivotPatient);
         }
 
-        [OpusDB(1898, OpusAppVer.Opus70, 1898, OpusBuild.All)]
+        [OpusDB(1898, OpusAppVer.Opus70, 1898, OPUS.Main.OpusBuild.General)]
         public void Update1898()
         {
            
         }
 
-        [OpusDB(1899, OpusAppVer.Opus70, 1899, OpusBuild.All)]
+        [OpusDB(1899, OpusAppVer.Opus70, 1899, OPUS.Main.OpusBuild.General)]
         public void Update1899()
         {
             DM.DeleteField("MainActor", "DisplayedName");
             DM.CreateField("MainActor", "DisplayedName");
         }
 
-        [OpusDB(1900, OpusAppVer.Opus71, 1900, OpusBuild.All)]
+        [OpusDB(1900, OpusAppVer.Opus71, 1900, OPUS.Main.OpusBuild.General)]
         public void Update1900()
         {
             DM.CreateSP("Createpedstatistics");
         }
 
-        [OpusDB(1901, OpusAppVer.Opus70, 1901, OpusBuild.All)]
+        [OpusDB(1901, OpusAppVer.Opus70, 1901, OPUS.Main.OpusBuild.General)]
         public void Update1901()
         {
             string strSQL = "UPDATE PivotGridReportSource set DataSourceName = N'"
-                + Functions.GetRightText(Resources.frmPivotReport_PivotPatient + "'" +
+                + OPUS.General.Functions.GetRightText(Resources.frmPivotReport_PivotPatient + "'" +
                 "WHERE PivotGridReportSourceGUID = '56DE0811-F681-48B6-8D76-1B3F68BE05B1' ");
             MSSQLDM.ExecuteSQL(strSQL);
 
             strSQL = "UPDATE PivotGridReportSource set DataSourceName = N'"
-                            + Functions.GetRightText(Resources.frmPivotReport_PivotEconomy + "'" +
+                            + OPUS.General.Functions.GetRightText(Resources.frmPivotReport_PivotEconomy + "'" +
             "WHERE PivotGridReportSourceGUID = '34EF725B-D4F9-4B4F-96D7-EB891A88F4AA' ");
 
             MSSQLDM.ExecuteSQL(strSQL);
 
             strSQL = "UPDATE PivotGridReportSource set DataSourceName = N'"
-                            + Functions.GetRightText(Resources.frmPivotReport_PivotDental + "'" +
+                            + OPUS.General.Functions.GetRightText(Resources.frmPivotReport_PivotDental + "'" +
             "WHERE PivotGridReportSourceGUID = '01DDF3E0-D855-4243-8947-294C65349961' ");
 
             MSSQLDM.ExecuteSQL(strSQL);
 
             strSQL = "UPDATE PivotGridReportSource set DataSourceName = N'"
-                           + Functions.GetRightText(Resources.frmPivotReport_PivotBooking + "'" +
+                           + OPUS.General.Functions.GetRightText(Resources.frmPivotReport_PivotBooking + "'" +
            "WHERE PivotGridReportSourceGUID = '2C837B18-7495-4357-9AE4-EF8374200B2A' ");
 
             MSSQLDM.ExecuteSQL(strSQL);
@@ -309,21 +309,21 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(strSQL);
         }
 
-        [OpusDB(1902, OpusAppVer.Opus70, 1902, OpusBuild.All)]
+        [OpusDB(1902, OpusAppVer.Opus70, 1902, OPUS.Main.OpusBuild.General)]
         public void Update1902()
         {
             // Adds or refreshes the predefined Setting row with this ID.
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[OpusTable.Setting], (int)Setting.HealthNetworkEnabled, true);
         }
 
-        [OpusDB(1903, OpusAppVer.Opus71, 1903, OpusBuild.All)]
+        [OpusDB(1903, OpusAppVer.Opus71, 1903, OPUS.Main.OpusBuild.General)]
         public void Update1903()
         {
             if (!DM.ObjectExist(ObjectType.Column, "ActorRememberNotes", "PopupRememberNotes"))
                 DM.CreateField("ActorRememberNotes", "PopupRememberNotes");
         }
 
-        [OpusDB(1904, OpusAppVer.Opus71, 1904, OpusBuild.All)]
+        [OpusDB(1904, OpusAppVer.Opus71, 1904, OPUS.Main.OpusBuild.General)]
         public void Update1904()
         {
             if (!DM.ObjectExist(ObjectType.Column, "lnkActorGroup", "TimeStamp"))
@@ -338,13 +338,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertLnkActorGroup");
         }
 
-        [OpusDB(1905, OpusAppVer.Opus71, 1905, OpusBuild.All)]
+        [OpusDB(1905, OpusAppVer.Opus71, 1905, OPUS.Main.OpusBuild.General)]
         public void Update1905()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[OpusTable.PermissionEntity], (int)Entity.DiagnosisTemplateSetting, true);
         }
 
-        [OpusDB(1906, OpusAppVer.Opus71, 1906, OpusBuild.All)]
+        [OpusDB(1906, OpusAppVer.Opus71, 1906, OPUS.Main.OpusBuild.General)]
         public void Update1906()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[OpusTable.Setting], (int)Setting.HealthNetworkLogNameStatus, true);
@@ -356,19 +356,19 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1907, OpusAppVer.Opus70, 1907, OpusBuild.All)]
+        [OpusDB(1907, OpusAppVer.Opus70, 1907, OPUS.Main.OpusBuild.General)]
         public void Update1907()
         {
             
         }
 
-        [OpusDB(1908, OpusAppVer.Opus71, 1908, OpusBuild.All)]
+        [OpusDB(1908, OpusAppVer.Opus71, 1908, OPUS.Main.OpusBuild.General)]
         public void Update1908()
         {
             DM.CreateSP("Createpedstatistics");
         }
 
-        [OpusDB(1909, OpusAppVer.Opus70, 1909, OpusBuild.All)]
+        [OpusDB(1909, OpusAppVer.Opus70, 1909, OPUS.Main.OpusBuild.General)]
         public void Update1909()
         {
             // AddYear only turns true when a row parses to exactly 7. Rows that do not parse are
@@ -434,24 +434,24 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1910, OpusAppVer.Opus71, 1910, OpusBuild.All)]
+        [OpusDB(1910, OpusAppVer.Opus71, 1910, OPUS.Main.OpusBuild.General)]
         public void Update1910()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[OpusTable.PermissionEntity], (int)Entity.ReferenceNumberSetting, true);
         }
 
-        [OpusDB(1911, OpusAppVer.Opus70, 1911, OpusBuild.All)]
+        [OpusDB(1911, OpusAppVer.Opus70, 1911, OPUS.Main.OpusBuild.General)]
         public void Update1911()
         {
             MSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET Name='PUL-utskrift', Description='PUL-utskrift' WHERE PermissionEntityID=38");
         }
 
-        [OpusDB(1912, OpusAppVer.Opus70, 1912, OpusBuild.All)]
+        [OpusDB(1912, OpusAppVer.Opus70, 1912, OPUS.Main.OpusBuild.General)]
         public void Update1912()
         {
         }
 
-        [OpusDB(1913, OpusAppVer.Opus71, 1913, OpusBuild.All)]
+        [OpusDB(1913, OpusAppVer.Opus71, 1913, OPUS.Main.OpusBuild.General)]
         public void Update1913()
         {
             if (!DM.ObjectExist(ObjectType.Table, "QueueCategory", "QueueCategory"))
@@ -472,7 +472,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateRecall");
         }
 
-        [OpusDB(1914, OpusAppVer.Opus70, 1914, OpusBuild.All)]
+        [OpusDB(1914, OpusAppVer.Opus70, 1914, OPUS.Main.OpusBuild.General)]
         public void Update1914()
         {
             if (!DM.ObjectExist(ObjectType.Column, "DentalRecordCommunicationItem", "CommunicationContent"))
@@ -481,12 +481,12 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1915, OpusAppVer.Opus70, 1915, OpusBuild.Demo)]
+        [OpusDB(1915, OpusAppVer.Opus70, 1915, OPUS.Main.OpusBuild.General)]
         public void Update1915()
         {
         }
 
-        [OpusDB(1916, OpusAppVer.Opus70, 1916, OpusBuild.All)]
+        [OpusDB(1916, OpusAppVer.Opus70, 1916, OPUS.Main.OpusBuild.General)]
         public void Update1916()
         {
             if (!DM.ObjectExist(ObjectType.Column, "ExportedInvoices", "GuardianSSN"))
@@ -495,28 +495,28 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1917, OpusAppVer.Opus70, 1917, OpusBuild.All)]
+        [OpusDB(1917, OpusAppVer.Opus70, 1917, OPUS.Main.OpusBuild.General)]
         public void Update1917()
         {
             
         }
 
 
-        [OpusDB(1918, OpusAppVer.Opus71, 1918, OpusBuild.Client)]
+        [OpusDB(1918, OpusAppVer.Opus71, 1918, OPUS.Main.OpusBuild.General)]
         public void Update1918()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[OpusTable.PermissionEntityGroup], (int)EntityGroup.TransactionExport, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[OpusTable.PermissionEntity], (int)Entity.TransactionExportSetting, true);
         }
 
-        [OpusDB(1919, OpusAppVer.Opus70, 1919, OpusBuild.All)]
+        [OpusDB(1919, OpusAppVer.Opus70, 1919, OPUS.Main.OpusBuild.General)]
         public void Update1919()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "HasAttachments"))
                 DM.CreateField("MessageCentral", "HasAttachments");
         }
 
-        [OpusDB(1920, OpusAppVer.Opus70, 1920, OpusBuild.Patient)]
+        [OpusDB(1920, OpusAppVer.Opus70, 1920, OPUS.Main.OpusBuild.General)]
         public void Update1920()
         {
             StringBuilder newStringBuilder = new StringBuilder();
@@ -559,7 +559,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(newStringBuilder.ToString());
         }
 
-        [OpusDB(1921, OpusAppVer.Opus71, 1921, OpusBuild.Demo)]
+        [OpusDB(1921, OpusAppVer.Opus71, 1921, OPUS.Main.OpusBuild.General)]
         public void Update1921()
         {
             if (!DM.ObjectExist(ObjectType.Table, "KithRecipients", "KithRecipients"))
@@ -568,7 +568,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1922, OpusAppVer.Opus71, 1922, OpusBuild.All)]
+        [OpusDB(1922, OpusAppVer.Opus71, 1922, OPUS.Main.OpusBuild.General)]
         public void Update1922()
         {
             MainFetcher mf = new MainFetcher() { LoginInfo = this.DBFetcher.LoginInfo };
@@ -610,17 +610,17 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1923, OpusAppVer.Opus71, 1923, OpusBuild.All)]
+        [OpusDB(1923, OpusAppVer.Opus71, 1923, OPUS.Main.OpusBuild.General)]
         public void Update1923()
         {
         }
 
-        [OpusDB(1924, OpusAppVer.Opus70, 1924, OpusBuild.Demo)]
+        [OpusDB(1924, OpusAppVer.Opus70, 1924, OPUS.Main.OpusBuild.General)]
         public void Update1924()
         {
         }
 
-        [OpusDB(1925, OpusAppVer.Opus71, 1925, OpusBuild.All)]
+        [OpusDB(1925, OpusAppVer.Opus71, 1925, OPUS.Main.OpusBuild.General)]
         public void Update1925()
         {
             DM.CreateView(OpusView.EmployeeSimple);
@@ -629,20 +629,20 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB(1926, OpusAppVer.Opus70, 1926, OpusBuild.All)]
+        [OpusDB(1926, OpusAppVer.Opus70, 1926, OPUS.Main.OpusBuild.General)]
         public void Update1926()
         {
 
         }
 
 
-        [OpusDB(1927, OpusAppVer.Opus71, 1927, OpusBuild.Demo)]
+        [OpusDB(1927, OpusAppVer.Opus71, 1927, OPUS.Main.OpusBuild.General)]
         public void Update1927()
         {
             DM.CreateView("ExternalMessageRecipientView");
         }
 
-        [OpusDB(1928, OpusAppVer.Opus71, 1928, OpusBuild.All)]
+        [OpusDB(1928, OpusAppVer.Opus71, 1928, OPUS.Main.OpusBuild.General)]
         public void Update1928()
         {
             DM.CreateSP("Createpedstatistics");

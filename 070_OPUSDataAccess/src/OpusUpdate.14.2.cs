@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// Deletes work periods that start after the employee quit and keeps those of employees
         /// with no quit date, then recreates SaveApplication.
         /// </summary>
-        [OpusDB(1971, OpusAppVer.Opus70, 1971, OpusBuild.All)]
+        [OpusDB(1971, OpusAppVer.Opus70, 1971, OPUS.Main.OpusBuild.General)]
         public void Update1971()
         {
             // The NOT NULL test keeps employees with no quit date out of the delete.

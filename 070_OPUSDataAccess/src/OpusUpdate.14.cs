@@ -26,7 +26,7 @@ namespace OPUS.DataAccess
         /// The work runs in a temporary stored procedure so the cursors execute on the server in
         /// one call.
         /// </summary>
-        [OpusDB((Int16)1929, OpusAppVer.Opus70, (Int16)1929, OpusBuild.All)]
+        [OpusDB((Int16)1929, OpusAppVer.Opus70, (Int16)1929, OPUS.Main.OpusBuild.General)]
         public void Update1929()
         {
             StringBuilder sb = new StringBuilder();
@@ -192,13 +192,13 @@ namespace OPUS.DataAccess
             DM.CreateView("ExternalMessageRecipientView");
         }
 
-        [OpusDB((Int16)1931, OpusAppVer.Opus71, (Int16)1931, OpusBuild.All)]
+        [OpusDB((Int16)1931, OpusAppVer.Opus71, (Int16)1931, OPUS.Main.OpusBuild.General)]
         public void Update1931()
         {
 
         }
 
-        [OpusDB((Int16)1932, OpusAppVer.Opus70, (Int16)1932, OpusBuild.All)]
+        [OpusDB((Int16)1932, OpusAppVer.Opus70, (Int16)1932, OPUS.Main.OpusBuild.General)]
         public void Update1932()
         {
             //Rätta alla behandlingsnamn
@@ -213,7 +213,7 @@ namespace OPUS.DataAccess
         #region RIS
 
 
-        [OpusDB((Int16)1933, OpusAppVer.Opus70, (Int16)1933, OpusBuild.All)]
+        [OpusDB((Int16)1933, OpusAppVer.Opus70, (Int16)1933, OPUS.Main.OpusBuild.General)]
         public void Update1933()
         {
             // The numbers pick entries in the named predefined tables. Each call sets that entry
@@ -227,7 +227,7 @@ namespace OPUS.DataAccess
 
         #endregion
 
-        [OpusDB((Int16)1934, OpusAppVer.Opus70, (Int16)1934, OpusBuild.All)]
+        [OpusDB((Int16)1934, OpusAppVer.Opus70, (Int16)1934, OPUS.Main.OpusBuild.General)]
         public void Update1934()
         {
             // Each column is changed only when both its table and the column exist. That lets one
@@ -511,7 +511,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SaveApplication");
         }
 
-        [OpusDB((Int16)1935, OpusAppVer.Opus70, (Int16)1935, OpusBuild.All)]
+        [OpusDB((Int16)1935, OpusAppVer.Opus70, (Int16)1935, OPUS.Main.OpusBuild.General)]
         public void Update1935()
         {
             // Sets permission entry 147 to true. Running it again gives the same result.
@@ -522,7 +522,7 @@ namespace OPUS.DataAccess
 
         #region 7.1 blocket: #2010.3#
 
-        [OpusDB((Int16)1936, OpusAppVer.Opus71, (Int16)1936, OpusBuild.All)]
+        [OpusDB((Int16)1936, OpusAppVer.Opus71, (Int16)1936, OPUS.Main.OpusBuild.General)]
         public void Update1936()
         {
             // Sets permission entry 149 to true. Running it again gives the same result.
@@ -531,7 +531,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB((Int16)1937, OpusAppVer.Opus70, (Int16)1937, OpusBuild.All)]
+        [OpusDB((Int16)1937, OpusAppVer.Opus70, (Int16)1937, OPUS.Main.OpusBuild.General)]
         public void Update1937()
         {
         }
@@ -541,7 +541,7 @@ namespace OPUS.DataAccess
 
         #region Bokningsunderlag till webben
 
-        [OpusDB((Int16)1938, OpusAppVer.Opus71, (Int16)1938, OpusBuild.All)]
+        [OpusDB((Int16)1938, OpusAppVer.Opus71, (Int16)1938, OPUS.Main.OpusBuild.General)]
         public void Update1938()
         {
             // Each column is added only if absent, so the step can be repeated.
@@ -561,7 +561,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBookingModel");
         }
 
-        [OpusDB((Int16)1939, OpusAppVer.Opus70, (Int16)1939, OpusBuild.All)]
+        [OpusDB((Int16)1939, OpusAppVer.Opus70, (Int16)1939, OPUS.Main.OpusBuild.General)]
         public void Update1939()
         {
             // Sets setting 298 to true. Running it again gives the same result.
@@ -569,13 +569,13 @@ namespace OPUS.DataAccess
                 (Int32)298, true);
         }
 
-        [OpusDB((Int16)1940, OpusAppVer.Opus71, (Int16)1940, OpusBuild.All)]
+        [OpusDB((Int16)1940, OpusAppVer.Opus71, (Int16)1940, OPUS.Main.OpusBuild.General)]
         public void Update1940()
         {
             DM.CreateSP("Createpedstatistics");
         }
 
-        [OpusDB((Int16)1941, OpusAppVer.Opus71, (Int16)1941, OpusBuild.All)]
+        [OpusDB((Int16)1941, OpusAppVer.Opus71, (Int16)1941, OPUS.Main.OpusBuild.General)]
         public void Update1941()
         {
             DM.CreateSP("SelectTodayList");
@@ -583,7 +583,7 @@ namespace OPUS.DataAccess
 
 
         #region #2011.3#
-        [OpusDB((Int16)1942, OpusAppVer.Opus70, (Int16)1942, OpusBuild.All)]
+        [OpusDB((Int16)1942, OpusAppVer.Opus70, (Int16)1942, OPUS.Main.OpusBuild.General)]
         public void Update1942()
         {
             #region Ny tabell
@@ -594,7 +594,7 @@ namespace OPUS.DataAccess
             #endregion
         }
 
-        [OpusDB((Int16)1943, OpusAppVer.Opus71, (Int16)1943, OpusBuild.All)]
+        [OpusDB((Int16)1943, OpusAppVer.Opus71, (Int16)1943, OPUS.Main.OpusBuild.General)]
         public void Update1943()
         {
             #region Ny kolumn
@@ -605,7 +605,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB((Int16)1944, OpusAppVer.Opus71, (Int16)1944, OpusBuild.All)]
+        [OpusDB((Int16)1944, OpusAppVer.Opus71, (Int16)1944, OPUS.Main.OpusBuild.General)]
         public void Update1944()
         {
             OPUS.DataAccess.Main.MainFetcher fetcher = new MainFetcher { LoginInfo = DBFetcher.LoginInfo };
@@ -629,7 +629,7 @@ namespace OPUS.DataAccess
         {
             DM.CreateSP("UpdatePatientNo");
         }
-        [OpusDB((Int16)1947, OpusAppVer.Opus71, (Int16)1947, OpusBuild.All)]
+        [OpusDB((Int16)1947, OpusAppVer.Opus71, (Int16)1947, OPUS.Main.OpusBuild.General)]
         public void Update1947()
         {
             // The new BaseBookingObject columns are added before the booking views and procedures
@@ -652,24 +652,24 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertBooking");
 
         }
-        [OpusDB((Int16)1948, OpusAppVer.Opus71, (Int16)1948, OpusBuild.All)]
+        [OpusDB((Int16)1948, OpusAppVer.Opus71, (Int16)1948, OPUS.Main.OpusBuild.General)]
         public void Update1948()
         {
         }
-        [OpusDB((Int16)1949, OpusAppVer.Opus70, (Int16)1949, OpusBuild.All)]
+        [OpusDB((Int16)1949, OpusAppVer.Opus70, (Int16)1949, OPUS.Main.OpusBuild.General)]
         public void Update1949()
         {
             DM.CreateSP("SaveApplication");
             DM.CreateSP("SelectNewCustomerNo");
         }
-        [OpusDB((Int16)1950, OpusAppVer.Opus71, (Int16)1950, OpusBuild.All)]
+        [OpusDB((Int16)1950, OpusAppVer.Opus71, (Int16)1950, OPUS.Main.OpusBuild.General)]
         public void Update1950()
         {
             DM.CreateView("EmployeeSimple");
             DM.CreateView("Employee");
             DM.CreateSP("SelectEmployeeByID");
         }
-        [OpusDB((Int16)1951, OpusAppVer.Opus71, (Int16)1951, OpusBuild.All)]
+        [OpusDB((Int16)1951, OpusAppVer.Opus71, (Int16)1951, OPUS.Main.OpusBuild.General)]
         public void Update1951()
         {
             DM.CreateSP("UpdateEmployee");
@@ -684,7 +684,7 @@ namespace OPUS.DataAccess
             (Int32)299, true);
         }
 
-        [OpusDB((Int16)1953, OpusAppVer.Opus70, (Int16)1953, OpusBuild.All)]
+        [OpusDB((Int16)1953, OpusAppVer.Opus70, (Int16)1953, OPUS.Main.OpusBuild.General)]
         public void Update1953()
         {
             OPUS.DataAccess.Main.MainFetcher fetcher = new MainFetcher { LoginInfo = DBFetcher.LoginInfo };
@@ -696,7 +696,7 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL(@"DELETE FROM Account WHERE ExternNo IN ('1581', '1920')");
         }
 
-        [OpusDB((Int16)1954, OpusAppVer.Opus70, (Int16)1954, OpusBuild.All)]
+        [OpusDB((Int16)1954, OpusAppVer.Opus70, (Int16)1954, OPUS.Main.OpusBuild.General)]
         public void Update1954()
         {
             DM.CreateSP("UpdatePasswordActor");
@@ -706,12 +706,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(@"UPDATE Application SET DBCulture = 'sv-SE'");
         }
 
-        [OpusDB((Int16)1955, OpusAppVer.Opus70, (Int16)1955, OpusBuild.All)]
+        [OpusDB((Int16)1955, OpusAppVer.Opus70, (Int16)1955, OPUS.Main.OpusBuild.General)]
         public void Update1955()
         {
         }
 
-        [OpusDB((Int16)1956, OpusAppVer.Opus71, (Int16)1956, OpusBuild.All)]
+        [OpusDB((Int16)1956, OpusAppVer.Opus71, (Int16)1956, OPUS.Main.OpusBuild.General)]
         public void Update1956()
         {
             // Announcement is checked first because the table may not exist. The column is added
@@ -720,7 +720,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("Announcement", "GuardianAddress2");
         }
 
-        [OpusDB((Int16)1957, OpusAppVer.Opus70, (Int16)1957, OpusBuild.All)]
+        [OpusDB((Int16)1957, OpusAppVer.Opus70, (Int16)1957, OPUS.Main.OpusBuild.General)]
         public void Update1957()
         {
             DM.CreateView("PivotEconomy");

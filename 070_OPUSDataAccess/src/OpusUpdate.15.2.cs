@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// Adds the PatDoNotDealWithHygInc column before the views and procedures are rebuilt, so
         /// that they can refer to it.
         /// </summary>
-        [OpusDB(1972, OpusAppVer.Opus71, 1972, OpusBuild.All)]
+        [OpusDB(1972, OpusAppVer.Opus71, 1972, OPUS.Main.OpusBuild.General)]
         public void Update1972()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EconomySettingActor", "PatDoNotDealWithHygInc"))

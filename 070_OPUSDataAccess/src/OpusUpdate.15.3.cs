@@ -3,42 +3,36 @@ using System.Text;
 
 using OPUS.Main;
 using OPUS.General;
-using OPUS.Exceptions;
 using OPUS.DataAccess;
 using OPUS.BusinessLogic;
 using System.Data;
 using OPUS.DataAccess.Main;
 using OPUS.DataAccess.General;
-using OPUS.DataAccess.DBManager;
-using OPUS.DataAccess.Account;
+using static OPUS.DataAccess.DBManager;
 using System.Windows.Forms;
 using System.Collections;
 using System.Resources;
 using System.Security.Permissions;
 using System.Security.Principal;
 using Microsoft.Win32;
-using OPUS.BusinessLogic.ClearingHouse;
 
 
 namespace OPUS.DataAccess
 {
-    internal class OpusUpdate
+    internal partial class OpusUpdate
     {
-        private IDM DM { get; set; }
-        private DBFetcher DBFetcher { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
         #region Update methods, added as needed.
 
         #region 70.x Updates
-        [OpusDB(1881, OpusAppVer.Opus70, 1881, OpusBuild.NotReleased)]
+        [OpusDB(1881, OpusAppVer.Opus70, 1881, OPUS.Main.OpusBuild.General)]
         public void Update1881()
         {
             string SQL = "UPDATE PivotGridReportSource SET ColumnMappingXML ='" + Staticvalues.PivotEconomy_NO() + @"' WHERE PivotGridReportSourceGUID = '34EF725B-D4F9-4B4F-96D7-EB891A88F4AA' ";
             this.MSSQLDM.ExecuteSQL(SQL);
         }
 
-        [OpusDB(1882, OpusAppVer.Opus70, 1882, OpusBuild.NotReleased)]
+        [OpusDB(1882, OpusAppVer.Opus70, 1882, OPUS.Main.OpusBuild.General)]
         public void Update1882()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 107, true);
@@ -46,26 +40,26 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 109, true);
         }
 
-        [OpusDB(1883, OpusAppVer.Opus70, 1883, OpusBuild.NotReleased)]
+        [OpusDB(1883, OpusAppVer.Opus70, 1883, OPUS.Main.OpusBuild.General)]
         public void Update1883()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1884, OpusAppVer.Opus71, 1884, OpusBuild.NotReleased)]
+        [OpusDB(1884, OpusAppVer.Opus71, 1884, OPUS.Main.OpusBuild.General)]
         public void Update1884()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1885, OpusAppVer.Opus70, 1885, OpusBuild.NotReleased)]
+        [OpusDB(1885, OpusAppVer.Opus70, 1885, OPUS.Main.OpusBuild.General)]
         public void Update1885()
         {
             //Change the length of PrintoutText to 300
             this.MSSQLDM.ExecuteSQL("ALTER TABLE Treatment ALTER COLUMN PrintoutText VARCHAR(300)");
         }
 
-        [OpusDB(1886, OpusAppVer.Opus71, 1886, OpusBuild.NotReleased)]
+        [OpusDB(1886, OpusAppVer.Opus71, 1886, OPUS.Main.OpusBuild.General)]
         public void Update1886()
         {
             if (DM.ObjectExist(ObjectType.ForeignKey, "Phone", "FK_Phone_Actor_ID")) { DM.DeleteForeignKey("Phone", "FK_Phone_Actor_ID"); }
@@ -109,14 +103,14 @@ namespace OPUS.DataAccess
             if (DM.ObjectExist(ObjectType.Table, "ContactActor", "ContactActor")) { DM.DeleteTable("ContactActor"); }
         }
 
-        [OpusDB(1887, OpusAppVer.Opus70, 1887, OpusBuild.NotReleased)]
+        [OpusDB(1887, OpusAppVer.Opus70, 1887, OPUS.Main.OpusBuild.General)]
         public void Update1887()
         {
             DM.CreateView("PivotEconomy");
             DM.CreateView("PivotDental");
         }
 
-        [OpusDB(1888, OpusAppVer.Opus70, 1888, OpusBuild.NotReleased)]
+        [OpusDB(1888, OpusAppVer.Opus70, 1888, OPUS.Main.OpusBuild.General)]
         public void Update1888()
         {
             this.MSSQLDM.ExecuteSQL("UPDATE PivotGridReportSource set DataSourceName = N'" + OPUS.General.Functions.GetRightText(Properties.Resources.frmPivotReport_PivotPatient + "'WHERE PivotGridReportSourceGUID = '56DE0811-F681-48B6-8D76-1B3F68BE05B1' "));
@@ -125,7 +119,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE PivotGridReportSource set DataSourceName = N'" + OPUS.General.Functions.GetRightText(Properties.Resources.frmPivotReport_PivotBooking + "'WHERE PivotGridReportSourceGUID = '2C837B18-7495-4357-9AE4-EF8374200B2A' "));
         }
 
-        [OpusDB(1889, OpusAppVer.Opus70, 1889, OpusBuild.NotReleased)]
+        [OpusDB(1889, OpusAppVer.Opus70, 1889, OPUS.Main.OpusBuild.General)]
         public void Update1889()
         {
             this.MSSQLDM.ExecuteSQL("UPDATE PivotGridReportSource SET ColumnMappingXML ='" + Staticvalues.PivotPatient_NO() + @"' WHERE PivotGridReportSourceGUID = '56DE0811-F681-48B6-8D76-1B3F68BE05B1' ");
@@ -134,7 +128,7 @@ namespace OPUS.DataAccess
             DM.CreateView("PivotPatient");
         }
 
-        [OpusDB(1890, OpusAppVer.Opus70, 1890, OpusBuild.NotReleased)]
+        [OpusDB(1890, OpusAppVer.Opus70, 1890, OPUS.Main.OpusBuild.General)]
         public void Update1890()
         {
             if (DM.ObjectExist(ObjectType.Column, "MessageInfo", "Actor_ID")) { DM.UpdateField("MessageInfo", "Actor_ID", FieldType.opInt, true); }
@@ -158,20 +152,20 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1891, OpusAppVer.Opus70, 1891, OpusBuild.NotReleased)]
+        [OpusDB(1891, OpusAppVer.Opus70, 1891, OPUS.Main.OpusBuild.General)]
         public void Update1891()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "CCOnly"))
                 DM.CreateField("MessageCentral", "CCOnly");
         }
 
-        [OpusDB(1892, OpusAppVer.Opus70, 1892, OpusBuild.NotReleased)]
+        [OpusDB(1892, OpusAppVer.Opus70, 1892, OPUS.Main.OpusBuild.General)]
         public void Update1892()
         {
             this.MSSQLDM.ExecuteSQL("UPDATE  NoPatientActor SET NSBRullenr = NULL");
         }
 
-        [OpusDB(1893, OpusAppVer.Opus70, 1893, OpusBuild.NotReleased)]
+        [OpusDB(1893, OpusAppVer.Opus70, 1893, OPUS.Main.OpusBuild.General)]
         public void Update1893()
         {
             if (!DM.ObjectExist(ObjectType.Table, "INI", "INI"))
@@ -183,7 +177,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("IF ((SELECT Count(ID) FROM Audit) IN (0)) INSERT INTO Audit (TimeStamp, ClientId, SessionID, LoginID, TypeID, EventID, SeverityID, Comment, WorkerID, CompanyID, PatientID, TableID, RecordID, CodeID) VALUES (GETDATE(), 0,1,1,1,0,0,'Started Audit',0,0,0,0,0,0)");
         }
 
-        [OpusDB(1894, OpusAppVer.Opus71, 1894, OpusBuild.NotReleased)]
+        [OpusDB(1894, OpusAppVer.Opus71, 1894, OPUS.Main.OpusBuild.General)]
         public void Update1894()
         {
             DM.DeleteField("MainActor", "DisplayedPersonalNo");
@@ -195,27 +189,27 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE NoPatientActor SET HealthGroup = NULL WHERE ActorID IN (SELECT ActorID FROM MainActor WHERE HasFHNumber = 1);");
         }
 
-        [OpusDB(1895, OpusAppVer.Opus70, 1895, OpusBuild.NotReleased)]
+        [OpusDB(1895, OpusAppVer.Opus70, 1895, OPUS.Main.OpusBuild.General)]
         public void Update1895()
         {
             DM.CreateSP("InsertRecordTextView");
             DM.CreateSP("UpdateRecordTextView");
         }
 
-        [OpusDB(1896, OpusAppVer.Opus70, 1896, OpusBuild.NotReleased)]
+        [OpusDB(1896, OpusAppVer.Opus70, 1896, OPUS.Main.OpusBuild.General)]
         public void Update1896()
         {
             //Change the length of UtskTekst to 300
             this.MSSQLDM.ExecuteSQL("ALTER TABLE Journal ALTER COLUMN UtskTekst VARCHAR(300)");
         }
 
-        [OpusDB(1897, OpusAppVer.Opus70, 1897, OpusBuild.NotReleased)]
+        [OpusDB(1897, OpusAppVer.Opus70, 1897, OPUS.Main.OpusBuild.General)]
         public void Update1897()
         {
             DM.CreateView("PivotPatient");
         }
 
-        [OpusDB(1898, OpusAppVer.Opus70, 1898, OpusBuild.NotReleased)]
+        [OpusDB(1898, OpusAppVer.Opus70, 1898, OPUS.Main.OpusBuild.General)]
         public void Update1898()
         {
             Supply sup = new Supply(this.MSSQLDM.LoginInfo.DBCulture);
@@ -223,19 +217,19 @@ namespace OPUS.DataAccess
             sup.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.UpdateEmptyValues);
         }
 
-        [OpusDB(1899, OpusAppVer.Opus70, 1899, OpusBuild.NotReleased)]
+        [OpusDB(1899, OpusAppVer.Opus70, 1899, OPUS.Main.OpusBuild.General)]
         public void Update1899()
         {
             DM.DeleteField("MainActor", "DisplayedName");
             DM.CreateField("MainActor", "DisplayedName");
         }
 
-        [OpusDB(1900, OpusAppVer.Opus71, 1900, OpusBuild.NotReleased)]
+        [OpusDB(1900, OpusAppVer.Opus71, 1900, OPUS.Main.OpusBuild.General)]
         public void Update1900()
         {
         }
 
-        [OpusDB(1901, OpusAppVer.Opus70, 1901, OpusBuild.NotReleased)]
+        [OpusDB(1901, OpusAppVer.Opus70, 1901, OPUS.Main.OpusBuild.General)]
         public void Update1901()
         {
             this.MSSQLDM.ExecuteSQL("UPDATE PivotGridReportSource set DataSourceName = N'" + OPUS.General.Functions.GetRightText(Properties.Resources.frmPivotReport_PivotPatient + "'WHERE PivotGridReportSourceGUID = '56DE0811-F681-48B6-8D76-1B3F68BE05B1' "));
@@ -245,21 +239,21 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE PivotGridReportSource SET ColumnMappingXML ='" + Staticvalues.PivotDental_NO() + @"' WHERE PivotGridReportSourceGUID = '01DDF3E0-D855-4243-8947-294C65349961' ");
         }
 
-        [OpusDB(1902, OpusAppVer.Opus70, 1902, OpusBuild.NotReleased)]
+        [OpusDB(1902, OpusAppVer.Opus70, 1902, OPUS.Main.OpusBuild.General)]
         public void Update1902()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 292, true);
 
         }
 
-        [OpusDB(1903, OpusAppVer.Opus71, 1903, OpusBuild.NotReleased)]
+        [OpusDB(1903, OpusAppVer.Opus71, 1903, OPUS.Main.OpusBuild.General)]
         public void Update1903()
         {
             if (!DM.ObjectExist(ObjectType.Column, "ActorRememberNotes", "PopupRememberNotes"))
                 DM.CreateField("ActorRememberNotes", "PopupRememberNotes");
         }
 
-        [OpusDB(1904, OpusAppVer.Opus71, 1904, OpusBuild.NotReleased)]
+        [OpusDB(1904, OpusAppVer.Opus71, 1904, OPUS.Main.OpusBuild.General)]
         public void Update1904()
         {
             // Declared NOT NULL with a getdate() default, so existing rows receive the time of the
@@ -269,14 +263,14 @@ namespace OPUS.DataAccess
             // Recreated after the column is added so the procedure can reference TimeStamp.
             DM.CreateSP("InsertLnkActorGroup");
         }
-        [OpusDB(1905, OpusAppVer.Opus71, 1905, OpusBuild.NotReleased)]
+        [OpusDB(1905, OpusAppVer.Opus71, 1905, OPUS.Main.OpusBuild.General)]
         public void Update1905()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.PatientGUID, true);
 
         }
 
-        [OpusDB(1906, OpusAppVer.Opus71, 1906, OpusBuild.NotReleased)]
+        [OpusDB(1906, OpusAppVer.Opus71, 1906, OPUS.Main.OpusBuild.General)]
         public void Update1906()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 293, true);
@@ -286,18 +280,18 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1907, OpusAppVer.Opus70, 1907, OpusBuild.NotReleased)]
+        [OpusDB(1907, OpusAppVer.Opus70, 1907, OPUS.Main.OpusBuild.General)]
         public void Update1907()
         {
 
         }
 
-        [OpusDB(1908, OpusAppVer.Opus71, 1908, OpusBuild.NotReleased)]
+        [OpusDB(1908, OpusAppVer.Opus71, 1908, OPUS.Main.OpusBuild.General)]
         public void Update1908()
         {
         }
 
-        [OpusDB(1909, OpusAppVer.Opus70, 1909, OpusBuild.NotReleased)]
+        [OpusDB(1909, OpusAppVer.Opus70, 1909, OPUS.Main.OpusBuild.General)]
         public void Update1909()
         {
             bool zInsertLastMaturationDay10 = false;
@@ -387,26 +381,26 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1910, OpusAppVer.Opus71, 1910, OpusBuild.NotReleased)]
+        [OpusDB(1910, OpusAppVer.Opus71, 1910, OPUS.Main.OpusBuild.General)]
         public void Update1910()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.LOUT, true);
 
         }
 
-        [OpusDB(1911, OpusAppVer.Opus70, 1911, OpusBuild.NotReleased)]
+        [OpusDB(1911, OpusAppVer.Opus70, 1911, OPUS.Main.OpusBuild.General)]
         public void Update1911()
         {
 
         }
 
-        [OpusDB(1912, OpusAppVer.Opus70, 1912, OpusBuild.NotReleased)]
+        [OpusDB(1912, OpusAppVer.Opus70, 1912, OPUS.Main.OpusBuild.General)]
         public void Update1912()
         {
 
         }
 
-        [OpusDB(1913, OpusAppVer.Opus71, 1913, OpusBuild.NotReleased)]
+        [OpusDB(1913, OpusAppVer.Opus71, 1913, OPUS.Main.OpusBuild.General)]
         public void Update1913()
         {
             //Add Queue Category table and add it to Recall
@@ -421,14 +415,14 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateRecall");
         }
 
-        [OpusDB(1914, OpusAppVer.Opus70, 1914, OpusBuild.NotReleased)]
+        [OpusDB(1914, OpusAppVer.Opus70, 1914, OPUS.Main.OpusBuild.General)]
         public void Update1914()
         {
             if (!DM.ObjectExist(ObjectType.Column, "DentalRecordCommunicationItem", "CommunicationContent"))
             { DM.CreateField("DentalRecordCommunicationItem", "CommunicationContent"); }
         }
 
-        [OpusDB(1915, OpusAppVer.Opus70, 1915, OpusBuild.Build04)]
+        [OpusDB(1915, OpusAppVer.Opus70, 1915, OPUS.Main.OpusBuild.General)]
         public void Update1915()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 76, true);
@@ -437,33 +431,33 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 116, true);
         }
 
-        [OpusDB(1916, OpusAppVer.Opus70, 1916, OpusBuild.NotReleased)]
+        [OpusDB(1916, OpusAppVer.Opus70, 1916, OPUS.Main.OpusBuild.General)]
         public void Update1916()
         {
             if (!DM.ObjectExist(ObjectType.Column, "ExportedInvoices", "GuardianSSN"))
             { DM.CreateField("ExportedInvoices", "GuardianSSN"); }
         }
 
-        [OpusDB(1917, OpusAppVer.Opus70, 1917, OpusBuild.NotReleased)]
+        [OpusDB(1917, OpusAppVer.Opus70, 1917, OPUS.Main.OpusBuild.General)]
         public void Update1917()
         {
         }
 
-        [OpusDB(1918, OpusAppVer.Opus71, 1918, OpusBuild.Build02)]
+        [OpusDB(1918, OpusAppVer.Opus71, 1918, OPUS.Main.OpusBuild.General)]
         public void Update1918()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntityGroup"], 16, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 148, true);
         }
 
-        [OpusDB(1919, OpusAppVer.Opus70, 1919, OpusBuild.NotReleased)]
+        [OpusDB(1919, OpusAppVer.Opus70, 1919, OPUS.Main.OpusBuild.General)]
         public void Update1919()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MessageCentral", "HasAttachments"))
             { DM.CreateField("MessageCentral", "HasAttachments"); }
         }
 
-        [OpusDB(1920, OpusAppVer.Opus70, 1920, OpusBuild.Build08)]
+        [OpusDB(1920, OpusAppVer.Opus70, 1920, OPUS.Main.OpusBuild.General)]
         public void Update1920()
         {
             StringBuilder sql48 = new StringBuilder();
@@ -504,13 +498,13 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1921, OpusAppVer.Opus71, 1921, OpusBuild.Build04)]
+        [OpusDB(1921, OpusAppVer.Opus71, 1921, OPUS.Main.OpusBuild.General)]
         public void Update1921()
         {
             if (!DM.ObjectExist(ObjectType.Table, "KithRecipients", "KithRecipients")) { DM.CreateTable("KithRecipients"); }
         }
 
-        [OpusDB(1922, OpusAppVer.Opus71, 1922, OpusBuild.NotReleased)]
+        [OpusDB(1922, OpusAppVer.Opus71, 1922, OPUS.Main.OpusBuild.General)]
         public void Update1922()
         {
             MainFetcher fetcher = new MainFetcher();
@@ -544,19 +538,19 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1923, OpusAppVer.Opus71, 1923, OpusBuild.NotReleased)]
+        [OpusDB(1923, OpusAppVer.Opus71, 1923, OPUS.Main.OpusBuild.General)]
         public void Update1923()
         {
         }
 
-        [OpusDB(1924, OpusAppVer.Opus70, 1924, OpusBuild.Build04)]
+        [OpusDB(1924, OpusAppVer.Opus70, 1924, OPUS.Main.OpusBuild.General)]
         public void Update1924()
         {
             //Rename the PUL printout permission
             this.MSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET Name='PUL-utskrift', Description='PUL-utskrift' WHERE PermissionEntityID=38");
         }
 
-        [OpusDB(1925, OpusAppVer.Opus71, 1925, OpusBuild.NotReleased)]
+        [OpusDB(1925, OpusAppVer.Opus71, 1925, OPUS.Main.OpusBuild.General)]
         public void Update1925()
         {
             DM.CreateView("EmployeeSimple");
@@ -564,18 +558,18 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectEmployeeByID");
         }
 
-        [OpusDB(1926, OpusAppVer.Opus70, 1926, OpusBuild.NotReleased)]
+        [OpusDB(1926, OpusAppVer.Opus70, 1926, OPUS.Main.OpusBuild.General)]
         public void Update1926()
         {
         }
 
-        [OpusDB(1927, OpusAppVer.Opus71, 1927, OpusBuild.Build04)]
+        [OpusDB(1927, OpusAppVer.Opus71, 1927, OPUS.Main.OpusBuild.General)]
         public void Update1927()
         {
             DM.CreateView("ExternalMessageRecipientView");
         }
 
-        [OpusDB(1928, OpusAppVer.Opus71, 1928, OpusBuild.NotReleased)]
+        [OpusDB(1928, OpusAppVer.Opus71, 1928, OPUS.Main.OpusBuild.General)]
         public void Update1928()
         {
         }

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
     /// Numbered, one-off upgrade steps. Each public method is one step, and its OpusDB attribute
     /// carries the step number and the application version it belongs to.
     /// </summary>
-    class OpusUpdate
+    partial class OpusUpdate
     {
         IDM DM { get; set; }
         MSSQLDM MSSQLDM { get; set; }
@@ -89,7 +89,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE Permission SET Permission=32 where PermissionEntity_ID = 11 AND Permission = 271");
         }
 
-        [OpusDB(1967, OpusAppVer.Opus70, 1967, build: OpusBuild.JG_1)]
+        [OpusDB(1967, OpusAppVer.Opus70, 1967, build: OPUS.Main.OpusBuild.General)]
         public void Update1967()
         {
         }
@@ -409,7 +409,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1985, OpusAppVer.Opus70, 1985, build: OpusBuild.DSS_1)]
+        [OpusDB(1985, OpusAppVer.Opus70, 1985, build: OPUS.Main.OpusBuild.General)]
         public void Update1985()
         {
         }

@@ -2,12 +2,9 @@ using System;
 using System.Data;
 using System.Text;
 using OPUS.Main;
-using OPUS.Resources;
 using OPUS.DataAccess.General;
 using OPUS.DataAccess.Main;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.SE;
-using OPUS.BusinessLogic.SE.Timereg;
 using Microsoft.SqlServer.Management.Smo;
 
 namespace OPUS.DataAccess
@@ -178,7 +175,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1930
 
-        [OpusDB(1930, OpusAppVer.Opus70, 1930, OpusBuild.V4)]
+        [OpusDB(1930, OpusAppVer.Opus70, 1930, OPUS.Main.OpusBuild.General)]
         public void Update1930()
         {
             // The table is created only when it is missing, so running the step again does not
@@ -656,7 +653,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1945
 
-        [OpusDB(1945, OpusAppVer.Opus71, 1945, OpusBuild.V8)]
+        [OpusDB(1945, OpusAppVer.Opus71, 1945, OPUS.Main.OpusBuild.General)]
         public void Update1945()
         {
             DM.CreateSP("UpdatePatientSe");
@@ -666,7 +663,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1946
 
-        [OpusDB(1946, OpusAppVer.Opus71, 1946, OpusBuild.V4)]
+        [OpusDB(1946, OpusAppVer.Opus71, 1946, OPUS.Main.OpusBuild.General)]
         public void Update1946()
         {
             DM.CreateSP("UpdatePatientNo");
@@ -749,7 +746,7 @@ namespace OPUS.DataAccess
 
         #region OpusDB 1952
 
-        [OpusDB(1952, OpusAppVer.Opus71, 1952, OpusBuild.V8)]
+        [OpusDB(1952, OpusAppVer.Opus71, 1952, OPUS.Main.OpusBuild.General)]
         public void Update1952()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 299, true);

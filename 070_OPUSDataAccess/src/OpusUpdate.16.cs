@@ -6,7 +6,7 @@ using DataAccess.DB;
 using OPUS.DataAccess.Main;
 using System.Linq;
 using OPUS.DataAccess;
-using OPUS.DataAccess.DBManager;
+using static OPUS.DataAccess.DBManager;
 using OPUS.Resource.Messages;
 namespace OPUS.DataAccess
 {
@@ -381,7 +381,7 @@ namespace OPUS.DataAccess
         /// Update2045 adds the same column under the same guard. Whichever of the two runs first
         /// creates it, and the other skips it.
         /// </summary>
-        [OpusDB(2043, OpusAppVer.Opus70, 2043, OpusBuild.Opus70b)]
+        [OpusDB(2043, OpusAppVer.Opus70, 2043, OPUS.Main.OpusBuild.General)]
         public void Update2043()
         {   // Flexecs #8956427
             if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "NorwegianRegisteredCompany"))

@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Writes predefined PermissionEntity row 153 for build 1974.
         /// </summary>
-        [OpusDB(1974, OpusAppVer.Opus71, 1974, OpusBuild.All)]
+        [OpusDB(1974, OpusAppVer.Opus71, 1974, OPUS.Main.OpusBuild.General)]
         public void Update1974()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 153, true);

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// Repeats the account type mapping from 1970, which changes nothing once done, and then
         /// deletes accounts with no external number.
         /// </summary>
-        [OpusDB(1975, OpusAppVer.Opus71, 1975, OpusBuild.All)]
+        [OpusDB(1975, OpusAppVer.Opus71, 1975, OPUS.Main.OpusBuild.General)]
         public void Update1975()
         {
             if (DM.ObjectExist(ObjectType.Table, "Account", "Account"))

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
 {
     internal partial class OpusUpdate
     {
-        [OpusDB(2081, OpusAppVer.Opus71, 2081, OpusBuild.All)]
+        [OpusDB(2081, OpusAppVer.Opus71, 2081, OPUS.Main.OpusBuild.General)]
         public void Update2081()
         {
             this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntityGroup"], 18, true);
@@ -25,12 +25,12 @@ namespace OPUS.DataAccess
                 this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], num, true);
         }
 
-        [OpusDB(2082, OpusAppVer.Opus71, 2082, OpusBuild.All)]
+        [OpusDB(2082, OpusAppVer.Opus71, 2082, OPUS.Main.OpusBuild.General)]
         public void Update2082()
         {
         }
 
-        [OpusDB(2083, OpusAppVer.Opus71, 2083, OpusBuild.All)]
+        [OpusDB(2083, OpusAppVer.Opus71, 2083, OPUS.Main.OpusBuild.General)]
         public void Update2083()
         {
             // Returns early when the column already exists, so the step can run against a database
@@ -40,7 +40,7 @@ namespace OPUS.DataAccess
             this.DM.CreateField("SMSReply", "Employee_ID");
         }
 
-        [OpusDB(2084, OpusAppVer.Opus71, 2084, OpusBuild.All)]
+        [OpusDB(2084, OpusAppVer.Opus71, 2084, OPUS.Main.OpusBuild.General)]
         public void Update2084()
         {
             // Entity 178 added here is removed again in Update2088 when that step's license and
@@ -55,16 +55,16 @@ namespace OPUS.DataAccess
             this.DM.CreateSP("InsertBusiness");
         }
 
-        [OpusDB(2085, OpusAppVer.Opus71, 2085, OpusBuild.All)]
+        [OpusDB(2085, OpusAppVer.Opus71, 2085, OPUS.Main.OpusBuild.General)]
         public void Update2085() => this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["Setting"], 311, true);
 
-        [OpusDB(2086, OpusAppVer.Opus71, 2086, OpusBuild.All)]
+        [OpusDB(2086, OpusAppVer.Opus71, 2086, OPUS.Main.OpusBuild.General)]
         public void Update2086() => this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], 179, true);
 
-        [OpusDB(2087, OpusAppVer.Opus71, 2087, OpusBuild.All)]
+        [OpusDB(2087, OpusAppVer.Opus71, 2087, OPUS.Main.OpusBuild.General)]
         public void Update2087() => this.DM.CreateSP("SelectBookingModelList");
 
-        [OpusDB(2088, OpusAppVer.Opus71, 2088, OpusBuild.All)]
+        [OpusDB(2088, OpusAppVer.Opus71, 2088, OPUS.Main.OpusBuild.General)]
         public void Update2088()
         {
             string strSQL = "SELECT *" + "\n" + "FROM Business" + "\n" + "WHERE BusinessLicenseID = 368499" + "\n" + "    AND ActiveLicense = 1" + "\n";
@@ -83,7 +83,7 @@ namespace OPUS.DataAccess
                 this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], 178, true);
         }
 
-        [OpusDB(2089, OpusAppVer.Opus71, 2089, OpusBuild.All)]
+        [OpusDB(2089, OpusAppVer.Opus71, 2089, OPUS.Main.OpusBuild.General)]
         public void Update2089()
         {
             // ObjectExist takes the object name twice for tables and procedures. Each drop is
@@ -101,7 +101,7 @@ namespace OPUS.DataAccess
             this.DM.DeleteSP("SelectPlannerNoteList");
         }
 
-        [OpusDB(2090, OpusAppVer.Opus71, 2090, OpusBuild.All)]
+        [OpusDB(2090, OpusAppVer.Opus71, 2090, OPUS.Main.OpusBuild.General)]
         public void Update2090()
         {
             this.DM.CreateSP("InsertPatientSe");
@@ -110,10 +110,10 @@ namespace OPUS.DataAccess
             this.DM.CreateSP("UpdateEmployee");
         }
 
-        [OpusDB(2091, OpusAppVer.Opus71, 2091, OpusBuild.All)]
+        [OpusDB(2091, OpusAppVer.Opus71, 2091, OPUS.Main.OpusBuild.General)]
         public void Update2091() => this.DM.CreateSP("SelectBookingModelDynamic");
 
-        [OpusDB(2092, OpusAppVer.Opus71, 2092, OpusBuild.All)]
+        [OpusDB(2092, OpusAppVer.Opus71, 2092, OPUS.Main.OpusBuild.General)]
         public void Update2092()
         {
             foreach (int num in new int[4]
@@ -126,10 +126,10 @@ namespace OPUS.DataAccess
                 this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], num, true);
         }
 
-        [OpusDB(2093, OpusAppVer.Opus71, 2093, OpusBuild.All)]
+        [OpusDB(2093, OpusAppVer.Opus71, 2093, OPUS.Main.OpusBuild.General)]
         public void Update2093() => this.DM.CreateSP("SelectNewOPUSID");
 
-        [OpusDB(2094, OpusAppVer.Opus71, 2094, OpusBuild.All)]
+        [OpusDB(2094, OpusAppVer.Opus71, 2094, OPUS.Main.OpusBuild.General)]
         public void Update2094()
         {
             if (!this.DM.ObjectExist(ObjectType.Column, "CustomerHistory", "RespEmployee_ID"))
@@ -141,7 +141,7 @@ namespace OPUS.DataAccess
             this.DM.CreateField("CustomerHistory", "CompanyName");
         }
 
-        [OpusDB(2095, OpusAppVer.Opus71, 2095, OpusBuild.All)]
+        [OpusDB(2095, OpusAppVer.Opus71, 2095, OPUS.Main.OpusBuild.General)]
         public void Update2095()
         {
             this.DM.CreateSP("SearchFreeWorkPeriods");
@@ -171,10 +171,10 @@ namespace OPUS.DataAccess
             this.DM.CreateIndex("WorkPeriod", "IX_WorkPeriod_EmployeeID_PeriodStart_ResourceID_WorkPeriodID_PeriodEnd_Status_BusinessID");
         }
 
-        [OpusDB(2096, OpusAppVer.Opus71, 2096, OpusBuild.All)]
+        [OpusDB(2096, OpusAppVer.Opus71, 2096, OPUS.Main.OpusBuild.General)]
         public void Update2096() => this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], 185, true);
 
-        [OpusDB(2097, OpusAppVer.Opus71, 2097, OpusBuild.All)]
+        [OpusDB(2097, OpusAppVer.Opus71, 2097, OPUS.Main.OpusBuild.General)]
         public void Update2097()
         {
             this.DM.DeleteSP("SelectNoOfBookings");
@@ -185,13 +185,13 @@ namespace OPUS.DataAccess
             this.DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(2098, OpusAppVer.Opus71, 2098, OpusBuild.All)]
+        [OpusDB(2098, OpusAppVer.Opus71, 2098, OPUS.Main.OpusBuild.General)]
         public void Update2098() => new Supply(this.MSSQLDM.LoginInfo.DBCulture)
         {
             LoginInfo = this.MSSQLDM.LoginInfo
         }.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.AskUser);
 
-        [OpusDB(2099, OpusAppVer.Opus71, 2099, OpusBuild.All)]
+        [OpusDB(2099, OpusAppVer.Opus71, 2099, OPUS.Main.OpusBuild.General)]
         public void Update2099()
         {
             string strSQL1 = "SELECT *" + "\n" + "FROM Business" + "\n" + "WHERE BusinessLicenseID = 368499" + "\n" + "    AND ActiveLicense = 1" + "\n";
@@ -214,12 +214,12 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2100, OpusAppVer.Opus71, 2100, OpusBuild.All)]
+        [OpusDB(2100, OpusAppVer.Opus71, 2100, OPUS.Main.OpusBuild.General)]
         public void Update2100()
         {
         }
 
-        [OpusDB(2101, OpusAppVer.Opus71, 2101, OpusBuild.All)]
+        [OpusDB(2101, OpusAppVer.Opus71, 2101, OPUS.Main.OpusBuild.General)]
         public void Update2101()
         {
             // The range is inclusive, so this registers 63 settings, 312 through 374.
@@ -227,15 +227,15 @@ namespace OPUS.DataAccess
                 this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["Setting"], preDefVal, true);
         }
 
-        [OpusDB(2102, OpusAppVer.Opus71, 2102, OpusBuild.All)]
+        [OpusDB(2102, OpusAppVer.Opus71, 2102, OPUS.Main.OpusBuild.General)]
         public void Update2102() => this.DM.CreateView("PivotEconomy");
 
-        [OpusDB(2103, OpusAppVer.Opus71, 2103, OpusBuild.All)]
+        [OpusDB(2103, OpusAppVer.Opus71, 2103, OPUS.Main.OpusBuild.General)]
         public void Update2103()
         {
         }
 
-        [OpusDB(2104, OpusAppVer.Opus71, 2104, OpusBuild.All)]
+        [OpusDB(2104, OpusAppVer.Opus71, 2104, OPUS.Main.OpusBuild.General)]
         public void Update2104()
         {
             if (this.DM.ObjectExist(ObjectType.Column, "BusinessActor", "KI_Converted"))
@@ -243,12 +243,12 @@ namespace OPUS.DataAccess
             this.DM.CreateField("BusinessActor", "KI_Converted");
         }
 
-        [OpusDB(2105, OpusAppVer.Opus71, 2105, OpusBuild.All)]
+        [OpusDB(2105, OpusAppVer.Opus71, 2105, OPUS.Main.OpusBuild.General)]
         public void Update2105()
         {
         }
 
-        [OpusDB(2106, OpusAppVer.Opus71, 2106, OpusBuild.All)]
+        [OpusDB(2106, OpusAppVer.Opus71, 2106, OPUS.Main.OpusBuild.General)]
         public void Update2106()
         {
             // Settings 348 and 349 fall inside the block registered in Update2101, so this step
@@ -257,7 +257,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("update Setting set DefaultValue = 1 where SettingID = 349");
         }
 
-        [OpusDB(2107, OpusAppVer.Opus71, 2107, OpusBuild.All)]
+        [OpusDB(2107, OpusAppVer.Opus71, 2107, OPUS.Main.OpusBuild.General)]
         public void Update2107()
         {
             this.DM.UpdateField("SMS", "Receiver", FieldType.opVarchar, (short)30);
@@ -266,17 +266,17 @@ namespace OPUS.DataAccess
             this.DM.UpdateField("SMSText", "Sender", FieldType.opVarchar, (short)30);
         }
 
-        [OpusDB(2108, OpusAppVer.Opus71, 2108, OpusBuild.All)]
+        [OpusDB(2108, OpusAppVer.Opus71, 2108, OPUS.Main.OpusBuild.General)]
         public void Update2108() => this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["Setting"], 298, true);
 
-        [OpusDB(2118, OpusAppVer.Opus71, 2118, OpusBuild.All)]
+        [OpusDB(2118, OpusAppVer.Opus71, 2118, OPUS.Main.OpusBuild.General)]
         public void Update2118()
         {
             this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], 186, true);
             this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], 187, true);
         }
 
-        [OpusDB(2119, OpusAppVer.Opus71, 2119, OpusBuild.All)]
+        [OpusDB(2119, OpusAppVer.Opus71, 2119, OPUS.Main.OpusBuild.General)]
         public void Update2119()
         {
             StringBuilder strSQL = new StringBuilder();
@@ -291,7 +291,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(strSQL.ToString());
         }
 
-        [OpusDB(2120, OpusAppVer.Opus71, 2120, OpusBuild.All)]
+        [OpusDB(2120, OpusAppVer.Opus71, 2120, OPUS.Main.OpusBuild.General)]
         public void Update2120()
         {
             if (this.DM.ObjectExist(ObjectType.Column, "PreblockModel", "Business_ID"))
@@ -336,12 +336,12 @@ namespace OPUS.DataAccess
             this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["Setting"], 377, true);
         }
 
-        [OpusDB(2121, OpusAppVer.Opus71, 2121, OpusBuild.All)]
+        [OpusDB(2121, OpusAppVer.Opus71, 2121, OPUS.Main.OpusBuild.General)]
         public void Update2121()
         {
         }
 
-        [OpusDB(2122, OpusAppVer.Opus71, 2122, OpusBuild.All)]
+        [OpusDB(2122, OpusAppVer.Opus71, 2122, OPUS.Main.OpusBuild.General)]
         public void Update2122()
         {
             if (this.DM.ObjectExist(ObjectType.Column, "Application", "DatabaseId"))
@@ -349,7 +349,7 @@ namespace OPUS.DataAccess
             this.DM.CreateField("Application", "DatabaseId");
         }
 
-        [OpusDB(2123, OpusAppVer.Opus71, 2123, OpusBuild.All)]
+        [OpusDB(2123, OpusAppVer.Opus71, 2123, OPUS.Main.OpusBuild.General)]
         public void Update2123()
         {
             if (this.DM.ObjectExist(ObjectType.Table, "InternetBookingPatientRegistration", "InternetBookingPatientRegistration"))
@@ -357,17 +357,17 @@ namespace OPUS.DataAccess
             this.DM.CreateTable("InternetBookingPatientRegistration");
         }
 
-        [OpusDB(2124, OpusAppVer.Opus71, 2124, OpusBuild.All)]
+        [OpusDB(2124, OpusAppVer.Opus71, 2124, OPUS.Main.OpusBuild.General)]
         public void Update2124()
         {
         }
 
-        [OpusDB(2125, OpusAppVer.Opus71, 2125, OpusBuild.All)]
+        [OpusDB(2125, OpusAppVer.Opus71, 2125, OPUS.Main.OpusBuild.General)]
         public void Update2125()
         {
         }
 
-        [OpusDB(2126, OpusAppVer.Opus71, 2126, OpusBuild.All)]
+        [OpusDB(2126, OpusAppVer.Opus71, 2126, OPUS.Main.OpusBuild.General)]
         public void Update2126()
         {
             if (this.DM.ObjectExist(ObjectType.Table, "DeviationProp", "DeviationProp"))
@@ -384,10 +384,10 @@ namespace OPUS.DataAccess
             this.DM.CreateTable("DeviationProp");
         }
 
-        [OpusDB(2127, OpusAppVer.Opus71, 2127, OpusBuild.All)]
+        [OpusDB(2127, OpusAppVer.Opus71, 2127, OPUS.Main.OpusBuild.General)]
         public void Update2127() => this.DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
 
-        [OpusDB(2128, OpusAppVer.Opus71, 2128, OpusBuild.All)]
+        [OpusDB(2128, OpusAppVer.Opus71, 2128, OPUS.Main.OpusBuild.General)]
         public void Update2128()
         {
             if (!this.DM.ObjectExist(ObjectType.CheckConstraint, "MainActor", "CHK_MainActor_CreationType"))
@@ -396,19 +396,19 @@ namespace OPUS.DataAccess
             this.DM.DeleteConstraint(ConstraintType.CheckConstraint, "MainActor", "CHK_MainActor_CreationType");
         }
 
-        [OpusDB(2129, OpusAppVer.Opus71, 2129, OpusBuild.All)]
+        [OpusDB(2129, OpusAppVer.Opus71, 2129, OPUS.Main.OpusBuild.General)]
         public void Update2129() => this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], 188, true);
 
         /// <summary>
         /// Same call as Update2098 and Update2151.
         /// </summary>
-        [OpusDB(2130, OpusAppVer.Opus71, 2130, OpusBuild.All)]
+        [OpusDB(2130, OpusAppVer.Opus71, 2130, OPUS.Main.OpusBuild.General)]
         public void Update2130() => new Supply(this.MSSQLDM.LoginInfo.DBCulture)
         {
             LoginInfo = this.MSSQLDM.LoginInfo
         }.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.AskUser);
 
-        [OpusDB(2131, OpusAppVer.Opus71, 2131, OpusBuild.All)]
+        [OpusDB(2131, OpusAppVer.Opus71, 2131, OPUS.Main.OpusBuild.General)]
         public void Update2131()
         {
             if (!this.DM.ObjectExist(ObjectType.Index, "SeStatisticalVisit", "IX_SeStatisticalVisit_PatientActor_ID"))
@@ -420,7 +420,7 @@ namespace OPUS.DataAccess
             this.DM.CreateIndex("Journal", "IX_Journal_AnBetID");
         }
 
-        [OpusDB(2132, OpusAppVer.Opus71, 2132, OpusBuild.All)]
+        [OpusDB(2132, OpusAppVer.Opus71, 2132, OPUS.Main.OpusBuild.General)]
         public void Update2132()
         {
             new Supply(this.MSSQLDM.LoginInfo.DBCulture)
@@ -430,7 +430,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE Price SET Description = 'Utredning inklusive undersökning, utförd av tandläkare' WHERE PriceCode = 'p108'");
         }
 
-        [OpusDB(2133, OpusAppVer.Opus71, 2133, OpusBuild.All)]
+        [OpusDB(2133, OpusAppVer.Opus71, 2133, OPUS.Main.OpusBuild.General)]
         public void Update2133()
         {
             if (this.DM.ObjectExist(ObjectType.Column, "BehandlingsGruppe", "Priority"))
@@ -438,17 +438,17 @@ namespace OPUS.DataAccess
             this.DM.CreateField("BehandlingsGruppe", "Priority");
         }
 
-        [OpusDB(2134, OpusAppVer.Opus71, 2134, OpusBuild.All)]
+        [OpusDB(2134, OpusAppVer.Opus71, 2134, OPUS.Main.OpusBuild.General)]
         public void Update2134() => this.DM.CreateSP("GetRegSettingGroup");
 
         /// <summary>
         /// Setting 367 already belongs to the 312 to 374 block from Update2101 and is registered
         /// again here.
         /// </summary>
-        [OpusDB(2135, OpusAppVer.Opus71, 2135, OpusBuild.All)]
+        [OpusDB(2135, OpusAppVer.Opus71, 2135, OPUS.Main.OpusBuild.General)]
         public void Update2135() => this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["Setting"], 367, true);
 
-        [OpusDB(2145, OpusAppVer.Opus71, 2145, OpusBuild.All)]
+        [OpusDB(2145, OpusAppVer.Opus71, 2145, OPUS.Main.OpusBuild.General)]
         public void Update2145()
         {
             if (!this.DM.ObjectExist(ObjectType.Column, "User", "IsOnlineBooking"))
@@ -466,7 +466,7 @@ namespace OPUS.DataAccess
             this.DM.CreateCheckConstraint("lnkUserUserGroup", "CK_PreventNonInteractiveUsersFromJoiningGroup");
         }
 
-        [OpusDB(2146, OpusAppVer.Opus71, 2146, OpusBuild.All)]
+        [OpusDB(2146, OpusAppVer.Opus71, 2146, OPUS.Main.OpusBuild.General)]
         public void Update2146()
         {
         }
@@ -475,19 +475,19 @@ namespace OPUS.DataAccess
         /// Existing Regdate values must convert to DATETIME, or the ALTER fails and the step fails
         /// with it.
         /// </summary>
-        [OpusDB(2147, OpusAppVer.Opus71, 2147, OpusBuild.All)]
+        [OpusDB(2147, OpusAppVer.Opus71, 2147, OPUS.Main.OpusBuild.General)]
         public void Update2147() => this.MSSQLDM.ExecuteSQL("ALTER TABLE CustomerHistory ALTER COLUMN Regdate DATETIME ");
 
         /// <summary>
         /// Same procedure as Update2127. It is recreated again in Update2149 and Update2153.
         /// </summary>
-        [OpusDB(2148, OpusAppVer.Opus71, 2148, OpusBuild.All)]
+        [OpusDB(2148, OpusAppVer.Opus71, 2148, OPUS.Main.OpusBuild.General)]
         public void Update2148() => this.DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
 
-        [OpusDB(2149, OpusAppVer.Opus71, 2149, OpusBuild.All)]
+        [OpusDB(2149, OpusAppVer.Opus71, 2149, OPUS.Main.OpusBuild.General)]
         public void Update2149() => this.DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
 
-        [OpusDB(2150, OpusAppVer.Opus71, 2150, OpusBuild.All)]
+        [OpusDB(2150, OpusAppVer.Opus71, 2150, OPUS.Main.OpusBuild.General)]
         public void Update2150()
         {
             // An existing column is brought to the current definition and a missing one is
@@ -500,13 +500,13 @@ namespace OPUS.DataAccess
             this.DM.CreateSP("InsertSeFKPatient");
         }
 
-        [OpusDB(2151, OpusAppVer.Opus71, 2151, OpusBuild.All)]
+        [OpusDB(2151, OpusAppVer.Opus71, 2151, OPUS.Main.OpusBuild.General)]
         public void Update2151() => new Supply(this.MSSQLDM.LoginInfo.DBCulture)
         {
             LoginInfo = this.MSSQLDM.LoginInfo
         }.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.AskUser);
 
-        [OpusDB(2152, OpusAppVer.Opus71, 2152, OpusBuild.All)]
+        [OpusDB(2152, OpusAppVer.Opus71, 2152, OPUS.Main.OpusBuild.General)]
         public void Update2152()
         {
             StringBuilder strSQL = new StringBuilder();
@@ -559,10 +559,10 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(strSQL.ToString());
         }
 
-        [OpusDB(2153, OpusAppVer.Opus71, 2153, OpusBuild.All)]
+        [OpusDB(2153, OpusAppVer.Opus71, 2153, OPUS.Main.OpusBuild.General)]
         public void Update2153() => this.DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
 
-        [OpusDB(2154, OpusAppVer.Opus71, 2154, OpusBuild.All)]
+        [OpusDB(2154, OpusAppVer.Opus71, 2154, OPUS.Main.OpusBuild.General)]
         public void Update2154()
         {
         }

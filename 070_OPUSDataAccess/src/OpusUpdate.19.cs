@@ -47,7 +47,7 @@ namespace OPUS.DataAccess
                 DM.CreateForeignKey("SeClaimMessageFileItems", "FK_SeClaimMessageFileItems_SeFkFileDescription");
         }
 
-        [OpusDB(2379, OpusAppVer.Opus71, 2379, OpusBuild.Trunk)]
+        [OpusDB(2379, OpusAppVer.Opus71, 2379, OPUS.Main.OpusBuild.General)]
         public void Update2379()
         {
             //SE4504956 
@@ -71,17 +71,17 @@ namespace OPUS.DataAccess
         /// <summary>
         /// No schema or data change is made at this version number.
         /// </summary>
-        [OpusDB(2380, OpusAppVer.Opus71, 2380, OpusBuild.Trunk)]
+        [OpusDB(2380, OpusAppVer.Opus71, 2380, OPUS.Main.OpusBuild.General)]
         public void Update2380()
         {
         }
 
-        [OpusDB(2381, OpusAppVer.Opus71, 2381, OpusBuild.Trunk)]
+        [OpusDB(2381, OpusAppVer.Opus71, 2381, OPUS.Main.OpusBuild.General)]
         public void Update2381()
         {
         }
 
-        [OpusDB(2387, OpusAppVer.Opus71, 2387, OpusBuild.Trunk)]
+        [OpusDB(2387, OpusAppVer.Opus71, 2387, OPUS.Main.OpusBuild.General)]
         public void Update2387()
         {
             // SW-35106
@@ -99,7 +99,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectUserByID");
             }
 
-        [OpusDB(2388, OpusAppVer.Opus71, 2388, OpusBuild.Trunk)]
+        [OpusDB(2388, OpusAppVer.Opus71, 2388, OPUS.Main.OpusBuild.General)]
         public void Update2388()
         {
             //SW-34484
@@ -118,7 +118,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectEmployeeByID");
         }
 
-        [OpusDB(2389, OpusAppVer.Opus71, 2389, OpusBuild.Trunk)]
+        [OpusDB(2389, OpusAppVer.Opus71, 2389, OPUS.Main.OpusBuild.General)]
         public void Update2389()
         {
             // SW-34699 
@@ -131,7 +131,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBusiness");
         }
 
-        [OpusDB(2390, OpusAppVer.Opus71, 2390, OpusBuild.Trunk)]
+        [OpusDB(2390, OpusAppVer.Opus71, 2390, OPUS.Main.OpusBuild.General)]
         public void Update2390()
         {
             //SW-35320
@@ -143,7 +143,7 @@ namespace OPUS.DataAccess
             supply.SpecialFunctionUpdateZipcode();
         }
 
-        [OpusDB(2391, OpusAppVer.Opus71, 2391, OpusBuild.Trunk)]
+        [OpusDB(2391, OpusAppVer.Opus71, 2391, OPUS.Main.OpusBuild.General)]
         public void Update2391()
         {
             //Check so this is a Swedish licensed DB
@@ -200,7 +200,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE Account SET Active = 0 WHERE InternNo = 320");
         }
 
-        [OpusDB(2392, OpusAppVer.Opus71, 2392, OpusBuild.Trunk)]
+        [OpusDB(2392, OpusAppVer.Opus71, 2392, OPUS.Main.OpusBuild.General)]
         public void Update2392()
         {
             //Check so this is a Swedish licensed DB
@@ -215,12 +215,12 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE Account SET AccountName = 'Kontant/växelkassa' WHERE ExternNo = 1911"); // SW-34586
         }
 
-        [OpusDB(2396, OpusAppVer.Opus71, 2396, OpusBuild.Trunk)]
+        [OpusDB(2396, OpusAppVer.Opus71, 2396, OPUS.Main.OpusBuild.General)]
         public void Update2396()
         {
         }
 
-        [OpusDB(2397, OpusAppVer.Opus71, 2397, OpusBuild.Trunk)]
+        [OpusDB(2397, OpusAppVer.Opus71, 2397, OPUS.Main.OpusBuild.General)]
         public void Update2397()
         {
             DM.UpdateField("EmployeeActor", "OptionalEmployeeNo");
@@ -228,7 +228,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateEmployee");
         }
 
-        [OpusDB(2398, OpusAppVer.Opus71, 2398, OpusBuild.Trunk)]
+        [OpusDB(2398, OpusAppVer.Opus71, 2398, OPUS.Main.OpusBuild.General)]
         public void Update2398()
         {
             //SW-34081 
@@ -240,19 +240,19 @@ namespace OPUS.DataAccess
                 DM.CreateField("SMSText", "Url");
         }
 
-        [OpusDB(2399, OpusAppVer.Opus71, 2399, OpusBuild.Trunk)]
+        [OpusDB(2399, OpusAppVer.Opus71, 2399, OPUS.Main.OpusBuild.General)]
         public void Update2399()
         {
         }
 
-        [OpusDB(2400, OpusAppVer.Opus71, 2400, OpusBuild.Trunk)]
+        [OpusDB(2400, OpusAppVer.Opus71, 2400, OPUS.Main.OpusBuild.General)]
         public void Update2400()
         {
             DM.CreateSP("SelectMainDataControlFiller");
             DM.CreateSP("SelectEmployeeToActivate");
         }
 
-        [OpusDB(2405, OpusAppVer.Opus71, 2405, OpusBuild.Trunk)]
+        [OpusDB(2405, OpusAppVer.Opus71, 2405, OPUS.Main.OpusBuild.General)]
         public void Update2405()
         {
             // SW-34725
@@ -266,7 +266,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("ExportedInvoices", "CustomerPersonalNumber");
         }
 
-        [OpusDB(2406, OpusAppVer.Opus71, 2406, OpusBuild.Trunk)]
+        [OpusDB(2406, OpusAppVer.Opus71, 2406, OPUS.Main.OpusBuild.General)]
         public void Update2406()
         {
             //Most swedish costestimates have been inputted with information set on wrong fields (full/real pat pay moved to insurance and insurance amount to pat pay)
@@ -280,34 +280,34 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(sql);
         }
 
-        [OpusDB(2407, OpusAppVer.Opus71, 2407, OpusBuild.Trunk)]
+        [OpusDB(2407, OpusAppVer.Opus71, 2407, OPUS.Main.OpusBuild.General)]
         public void Update2407()
         {
             //Version for Quartz (Version number overlapping by mistake... Thats why there is no code)
         }
 
-        [OpusDB(2413, OpusAppVer.Opus71, 2413, OpusBuild.Trunk)]
+        [OpusDB(2413, OpusAppVer.Opus71, 2413, OPUS.Main.OpusBuild.General)]
         public void Update2413()
         {
         }
 
-        [OpusDB(2414, OpusAppVer.Opus71, 2414, OpusBuild.Trunk)]
+        [OpusDB(2414, OpusAppVer.Opus71, 2414, OPUS.Main.OpusBuild.General)]
         public void Update2414()
         {
         }
 
-        [OpusDB(2415, OpusAppVer.Opus71, 2415, OpusBuild.Trunk)]
+        [OpusDB(2415, OpusAppVer.Opus71, 2415, OPUS.Main.OpusBuild.General)]
         public void Update2415()
         {
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB(2416, OpusAppVer.Opus71, 2416, OpusBuild.Trunk)]
+        [OpusDB(2416, OpusAppVer.Opus71, 2416, OPUS.Main.OpusBuild.General)]
         public void Update2416()
         {
         }
 
-        [OpusDB(2417, OpusAppVer.Opus71, 2417, OpusBuild.Trunk)]
+        [OpusDB(2417, OpusAppVer.Opus71, 2417, OPUS.Main.OpusBuild.General)]
         public void Update2417()
         {
             // Alters the column only where it exists; databases without it are left as they are.
@@ -315,7 +315,7 @@ namespace OPUS.DataAccess
                 DM.UpdateField("Health", "Employee_ID");
         }
 
-        [OpusDB(2418, OpusAppVer.Opus71, 2418, OpusBuild.Trunk)]
+        [OpusDB(2418, OpusAppVer.Opus71, 2418, OPUS.Main.OpusBuild.General)]
         public void Update2418()
         {
             //SW-35695
@@ -328,7 +328,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBusiness");
         }
 
-        [OpusDB(2424, OpusAppVer.Opus71, 2424, OpusBuild.Trunk)]
+        [OpusDB(2424, OpusAppVer.Opus71, 2424, OPUS.Main.OpusBuild.General)]
         public void Update2424()
         {
             //SE4506618
@@ -340,7 +340,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("SeDentalCareContractMessage", "ChangedEndDate");
         }
 
-        [OpusDB(2425, OpusAppVer.Opus71, 2425, OpusBuild.Trunk)]
+        [OpusDB(2425, OpusAppVer.Opus71, 2425, OPUS.Main.OpusBuild.General)]
         public void Update2425()
         {
             //SE4506618
@@ -348,7 +348,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("SeClaimMessage", "ATBUsageCountVersion");
         }
 
-        [OpusDB(2426, OpusAppVer.Opus71, 2426, OpusBuild.Trunk)]
+        [OpusDB(2426, OpusAppVer.Opus71, 2426, OPUS.Main.OpusBuild.General)]
         public void Update2426()
         {
             //SW-35341
@@ -361,7 +361,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateHealthProp");
         }
 
-        [OpusDB(2427, OpusAppVer.Opus71, 2427, OpusBuild.Trunk)]
+        [OpusDB(2427, OpusAppVer.Opus71, 2427, OPUS.Main.OpusBuild.General)]
         public void Update2427()
         {
             //SW-33796 SW-33795			
@@ -423,13 +423,13 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(sqlStr.ToString());
         }
 
-        [OpusDB(2428, OpusAppVer.Opus71, 2428, OpusBuild.Trunk)]
+        [OpusDB(2428, OpusAppVer.Opus71, 2428, OPUS.Main.OpusBuild.General)]
         public void Update2428()
         {
            
         }
 
-        [OpusDB(2429, OpusAppVer.Opus71, 2429, OpusBuild.Trunk)]
+        [OpusDB(2429, OpusAppVer.Opus71, 2429, OPUS.Main.OpusBuild.General)]
         public void Update2429()
         {
             // SW-35243
@@ -443,18 +443,18 @@ namespace OPUS.DataAccess
                 DM.CreateField("Utskrifter", "FiAboutProhibitionOfRenewal");
         }
 
-        [OpusDB(2430, OpusAppVer.Opus71, 2430, OpusBuild.Trunk)]
+        [OpusDB(2430, OpusAppVer.Opus71, 2430, OPUS.Main.OpusBuild.General)]
         public void Update2430()
         {
         }
 
-        [OpusDB(2431, OpusAppVer.Opus71, 2431, OpusBuild.Trunk)]
+        [OpusDB(2431, OpusAppVer.Opus71, 2431, OPUS.Main.OpusBuild.General)]
         public void Update2431()
         {
             // SW-37490
         }
 
-        [OpusDB(2432, OpusAppVer.Opus71, 2432, OpusBuild.Trunk)]
+        [OpusDB(2432, OpusAppVer.Opus71, 2432, OPUS.Main.OpusBuild.General)]
         public void Update2432()
         {
             //SW-37241
@@ -469,7 +469,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(sql);
         }
 
-        [OpusDB(2433, OpusAppVer.Opus71, 2433, OpusBuild.Trunk)]
+        [OpusDB(2433, OpusAppVer.Opus71, 2433, OPUS.Main.OpusBuild.General)]
         public void Update2433()
         {
             //SW-33406 (Changing logic for if its classified as a school dentist/health IP)
@@ -490,19 +490,19 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectEmployeeByID");
         }
 
-        [OpusDB(2434, OpusAppVer.Opus71, 2434, OpusBuild.Trunk)]
+        [OpusDB(2434, OpusAppVer.Opus71, 2434, OPUS.Main.OpusBuild.General)]
         public void Update2434()
         {
             //SW-33240, InsertRecord added too
         }
 
-        [OpusDB(2435, OpusAppVer.Opus71, 2435, OpusBuild.Trunk)]
+        [OpusDB(2435, OpusAppVer.Opus71, 2435, OPUS.Main.OpusBuild.General)]
         public void Update2435()
         {
             DM.CreateSP("InsertRecord");
         }
 
-        [OpusDB(2440, OpusAppVer.Opus71, 2440, OpusBuild.Trunk)]
+        [OpusDB(2440, OpusAppVer.Opus71, 2440, OPUS.Main.OpusBuild.General)]
         public void Update2440()
         {
             // SW-36100
@@ -525,7 +525,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBusiness");			
         }
 
-        [OpusDB(2441, OpusAppVer.Opus71, 2441, OpusBuild.Trunk)]
+        [OpusDB(2441, OpusAppVer.Opus71, 2441, OPUS.Main.OpusBuild.General)]
         public void Update2441()
         {
             // The column has to exist before the UPDATE below, which writes to it. That UPDATE
@@ -537,12 +537,12 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(@"UPDATE ExternalService SET DefaultURL = 'https://s1.credicare.no/CCInvoiceSecureSer/US.USDF.WebAPIService.USDFService.svc', DefaultURLNHN = 'https://privilix.credicare.no/USDFWebServiceV2/US.USDF.WebAPIService.USDFService.svc' WHERE ExternalServiceGUID = '712F6397-C247-48EA-9AC3-74E2DD4888E8'");
         }
 
-        [OpusDB(2442, OpusAppVer.Opus71, 2442, OpusBuild.Trunk)]
+        [OpusDB(2442, OpusAppVer.Opus71, 2442, OPUS.Main.OpusBuild.General)]
         public void Update2442()
         {
         }
 
-        [OpusDB(2443, OpusAppVer.Opus71, 2443, OpusBuild.Trunk)]
+        [OpusDB(2443, OpusAppVer.Opus71, 2443, OPUS.Main.OpusBuild.General)]
         public void Update2443()
         {
             //SW-19796
@@ -552,7 +552,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("lnkPatientGuardian", "HasBeenSet");
         }
 
-        [OpusDB(2444, OpusAppVer.Opus71, 2444, OpusBuild.Trunk)]
+        [OpusDB(2444, OpusAppVer.Opus71, 2444, OPUS.Main.OpusBuild.General)]
         public void Update2444()
         {
             //SW-32464
@@ -565,7 +565,7 @@ namespace OPUS.DataAccess
                 DM.CreateTable("lnkListOfPriceLists");
         }
 
-        [OpusDB(2445, OpusAppVer.Opus71, 2445, OpusBuild.Trunk)]
+        [OpusDB(2445, OpusAppVer.Opus71, 2445, OPUS.Main.OpusBuild.General)]
         public void Update2445()
         {
             //SW-19790
@@ -580,14 +580,14 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateGuardian");
         }
 
-        [OpusDB(2446, OpusAppVer.Opus71, 2446, OpusBuild.Trunk)]
+        [OpusDB(2446, OpusAppVer.Opus71, 2446, OPUS.Main.OpusBuild.General)]
         public void Update2446()
         {
             //SW-32112 
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB(2447, OpusAppVer.Opus71, 2447, OpusBuild.Trunk)]
+        [OpusDB(2447, OpusAppVer.Opus71, 2447, OPUS.Main.OpusBuild.General)]
         public void Update2447()
         {
             // SW-37399
@@ -599,7 +599,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBusiness");
         }
 
-        [OpusDB(2453, OpusAppVer.Opus71, 2453, OpusBuild.Trunk)]
+        [OpusDB(2453, OpusAppVer.Opus71, 2453, OPUS.Main.OpusBuild.General)]
         public void Update2453()
         {
             // SW-38304
@@ -609,7 +609,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertBookingHistory");
         }
 
-        [OpusDB(2454, OpusAppVer.Opus71, 2454, OpusBuild.Trunk)]
+        [OpusDB(2454, OpusAppVer.Opus71, 2454, OPUS.Main.OpusBuild.General)]
         public void Update2454()
         {
             // SW-34310
@@ -622,7 +622,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBookingModel");
         }
 
-        [OpusDB(2455, OpusAppVer.Opus71, 2455, OpusBuild.Trunk)]
+        [OpusDB(2455, OpusAppVer.Opus71, 2455, OPUS.Main.OpusBuild.General)]
         public void Update2455()
         {
             // SW-38469
@@ -630,20 +630,20 @@ namespace OPUS.DataAccess
                 DM.CreateField("TKassen", "Merknad");
         }
 
-        [OpusDB(2456, OpusAppVer.Opus71, 2456, OpusBuild.Trunk)]
+        [OpusDB(2456, OpusAppVer.Opus71, 2456, OPUS.Main.OpusBuild.General)]
         public void Update2456()
         {
             // SW-34069
         }
 
-        [OpusDB(2457, OpusAppVer.Opus71, 2457, OpusBuild.Trunk)]
+        [OpusDB(2457, OpusAppVer.Opus71, 2457, OPUS.Main.OpusBuild.General)]
         public void Update2457()
         {
             // SW-38749
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 206, true);
         }
 
-        [OpusDB(2460, OpusAppVer.Opus71, 2460, OpusBuild.Trunk)]
+        [OpusDB(2460, OpusAppVer.Opus71, 2460, OPUS.Main.OpusBuild.General)]
         public void Update2460()
         {
             //SW-38660
@@ -662,7 +662,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(2462, OpusAppVer.Opus71, 2462, OpusBuild.Trunk)]
+        [OpusDB(2462, OpusAppVer.Opus71, 2462, OPUS.Main.OpusBuild.General)]
         public void Update2462()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PayTerminalPhysical", "LogFolderPath"))
@@ -672,7 +672,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertPayTerminalPhysical");
         }
 
-        [OpusDB(2463, OpusAppVer.Opus71, 2463, OpusBuild.Trunk)]
+        [OpusDB(2463, OpusAppVer.Opus71, 2463, OPUS.Main.OpusBuild.General)]
         public void Update2463()
         {
             // SW-36386
@@ -687,7 +687,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 399, true);
         }
 
-        [OpusDB(2464, OpusAppVer.Opus71, 2464, OpusBuild.Trunk)]
+        [OpusDB(2464, OpusAppVer.Opus71, 2464, OPUS.Main.OpusBuild.General)]
         public void Update2464()
         {
         }

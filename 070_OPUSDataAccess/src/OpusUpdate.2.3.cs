@@ -10,33 +10,33 @@ namespace OPUS.DataAccess
 {
     internal partial class OpusUpdate
     {
-        [OpusDB(1153, global::OPUS.Main.OpusAppVer.Opus60, 1153, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1153, OpusAppVer.Opus60, 1153, OPUS.Main.OpusBuild.General)]
         public void Update1153()
         {
             DM.CreateSP("InsertRecord");
             DM.CreateSP("UpdateRecord");
         }
 
-        [OpusDB(1154, global::OPUS.Main.OpusAppVer.Opus60, 1154, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1154, OpusAppVer.Opus60, 1154, OPUS.Main.OpusBuild.General)]
         public void Update1154()
         {
             DM.CreateView("TreatmentView");
             DM.CreateSP("SelectTreatmentSchedularPriceList");
         }
 
-        [OpusDB(1155, global::OPUS.Main.OpusAppVer.Opus60, 1155, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1155, OpusAppVer.Opus60, 1155, OPUS.Main.OpusBuild.General)]
         public void Update1155()
         {
             DM.CreateSP("DeleteUser");
         }
 
-        [OpusDB(1156, global::OPUS.Main.OpusAppVer.Opus60, 1156, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1156, OpusAppVer.Opus60, 1156, OPUS.Main.OpusBuild.General)]
         public void Update1156()
         {
             MSSQLDM.UpdateField("InvoicePaymentRecord", "RecordText", FieldType.opVarchar, 150);
         }
 
-        [OpusDB(1157, global::OPUS.Main.OpusAppVer.Opus60, 1157, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1157, OpusAppVer.Opus60, 1157, OPUS.Main.OpusBuild.General)]
         public void Update1157()
         {
             // Predefined rows with keys 82 to 85 are refreshed in both ItemCode and TreatmentCode.
@@ -52,13 +52,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 85, true);
         }
 
-        [OpusDB(1158, global::OPUS.Main.OpusAppVer.Opus60, 1158, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1158, OpusAppVer.Opus60, 1158, OPUS.Main.OpusBuild.General)]
         public void Update1158()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1159, global::OPUS.Main.OpusAppVer.Opus60, 1159, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1159, OpusAppVer.Opus60, 1159, OPUS.Main.OpusBuild.General)]
         public void Update1159()
         {
             DM.CreateSP("SelectBookingDynamic");
@@ -69,13 +69,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectMainDataControlFiller");
         }
 
-        [OpusDB(1160, global::OPUS.Main.OpusAppVer.Opus60, 1160, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1160, OpusAppVer.Opus60, 1160, OPUS.Main.OpusBuild.General)]
         public void Update1160()
         {
             DM.CreateField("Journal", "EcoClosedToZero");
         }
 
-        [OpusDB(1161, global::OPUS.Main.OpusAppVer.Opus60, 1161, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1161, OpusAppVer.Opus60, 1161, OPUS.Main.OpusBuild.General)]
         public void Update1161()
         {
             DM.CreateSP("SelectMainDataControlFiller");
@@ -91,33 +91,33 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectBookingModelDynamic");
         }
 
-        [OpusDB(1162, global::OPUS.Main.OpusAppVer.Opus60, 1162, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1162, OpusAppVer.Opus60, 1162, OPUS.Main.OpusBuild.General)]
         public void Update1162()
         {
             DM.CreateSP("SelectEmptyWorkingHour");
         }
 
-        [OpusDB(1163, global::OPUS.Main.OpusAppVer.Opus60, 1163, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1163, OpusAppVer.Opus60, 1163, OPUS.Main.OpusBuild.General)]
         public void Update1163()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["HealthField"],
                 (int)HealthField.LacksAntibiotics, true);
         }
 
-        [OpusDB(1164, global::OPUS.Main.OpusAppVer.Opus60, 1164, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1164, OpusAppVer.Opus60, 1164, OPUS.Main.OpusBuild.General)]
         public void Update1164()
         {
             this.MSSQLDM.UpdateField("Health", "LastTreatment", FieldType.opVarchar, 15);
         }
 
-        [OpusDB(1165, global::OPUS.Main.OpusAppVer.Opus60, 1165, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1165, OpusAppVer.Opus60, 1165, OPUS.Main.OpusBuild.General)]
         public void Update1165()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"],
                 (int)Entity.QueuedAppointment, true);
         }
 
-        [OpusDB(1166, global::OPUS.Main.OpusAppVer.Opus60, 1166, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1166, OpusAppVer.Opus60, 1166, OPUS.Main.OpusBuild.General)]
         public void Update1166()
         {
             // The index covers Priority, so it is dropped before the column type changes and
@@ -133,7 +133,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePlannerResource");
         }
 
-        [OpusDB(1167, global::OPUS.Main.OpusAppVer.Opus60, 1167, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1167, OpusAppVer.Opus60, 1167, OPUS.Main.OpusBuild.General)]
         public void Update1167()
         {
             DM.CreateView("ClassicPasientCompanyView");
@@ -142,19 +142,19 @@ namespace OPUS.DataAccess
             DM.CreateView("ClassicPasientWorkerView");
         }
 
-        [OpusDB(1168, global::OPUS.Main.OpusAppVer.Opus60, 1168, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1168, OpusAppVer.Opus60, 1168, OPUS.Main.OpusBuild.General)]
         public void Update1168()
         {
             DM.CreateSP("SelectNoOfBookings");
         }
 
-        [OpusDB(1169, global::OPUS.Main.OpusAppVer.Opus60, 1169, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1169, OpusAppVer.Opus60, 1169, OPUS.Main.OpusBuild.General)]
         public void Update1169()
         {
             DM.CreateSP("SelectMainDataControlFiller");
         }
 
-        [OpusDB(1170, global::OPUS.Main.OpusAppVer.Opus60, 1170, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1170, OpusAppVer.Opus60, 1170, OPUS.Main.OpusBuild.General)]
         public void Update1170()
         {
             DM.DeleteIndex("lnkPlannerResource",
@@ -167,20 +167,20 @@ namespace OPUS.DataAccess
                 "IX_PK_lnkPlannerResource_Resource_ID_Planner_ID_Priority");
         }
 
-        [OpusDB(1171, global::OPUS.Main.OpusAppVer.Opus60, 1171, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1171, OpusAppVer.Opus60, 1171, OPUS.Main.OpusBuild.General)]
         public void Update1171()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"], 86, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 86, true);
         }
 
-        [OpusDB(1172, global::OPUS.Main.OpusAppVer.Opus60, 1172, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1172, OpusAppVer.Opus60, 1172, OPUS.Main.OpusBuild.General)]
         public void Update1172()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 80, true);
         }
 
-        [OpusDB(1173, global::OPUS.Main.OpusAppVer.Opus60, 1173, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1173, OpusAppVer.Opus60, 1173, OPUS.Main.OpusBuild.General)]
         public void Update1173()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"], 87, true);
@@ -216,7 +216,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 101, true);
         }
 
-        [OpusDB(1174, global::OPUS.Main.OpusAppVer.Opus60, 1174, global::OPUS.Main.OpusBuild.OpusAll)]
+        [OpusDB(1174, OpusAppVer.Opus60, 1174, OPUS.Main.OpusBuild.General)]
         public void Update1174()
         {
             // The text from the resource is quote-escaped before being formatted into the SQL
@@ -240,32 +240,32 @@ namespace OPUS.DataAccess
             return value == null ? null : value.Replace("'", "''");
         }
 
-        [OpusDB(1175, OpusAppVer.Opus60, 1175, OpusBuild.OpusAll)]
+        [OpusDB(1175, OpusAppVer.Opus60, 1175, OPUS.Main.OpusBuild.General)]
         public void Update1175()
         {
             DM.CreateSP("SelectBookingList");
         }
 
-        [OpusDB(1176, OpusAppVer.Opus60, 1176, OpusBuild.OpusAll)]
+        [OpusDB(1176, OpusAppVer.Opus60, 1176, OPUS.Main.OpusBuild.General)]
         public void Update1176()
         {
             DM.CreateSP("SelectUserPermissionList");
         }
 
-        [OpusDB(1177, OpusAppVer.Opus60, 1177, OpusBuild.OpusAll)]
+        [OpusDB(1177, OpusAppVer.Opus60, 1177, OPUS.Main.OpusBuild.General)]
         public void Update1177()
         {
             DM.CreateSP("UpdatePeriod");
             DM.CreateSP("DeletePeriod");
         }
 
-        [OpusDB(1178, OpusAppVer.Opus60, 1178, OpusBuild.OpusAll)]
+        [OpusDB(1178, OpusAppVer.Opus60, 1178, OPUS.Main.OpusBuild.General)]
         public void Update1178()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 175, true);
         }
 
-        [OpusDB(1179, OpusAppVer.Opus60, 1179, OpusBuild.OpusAll)]
+        [OpusDB(1179, OpusAppVer.Opus60, 1179, OPUS.Main.OpusBuild.General)]
         public void Update1179()
         {
             // The Settings group and the AppointmentEmptyBlockModels entity are written as integer
@@ -274,13 +274,13 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(string.Format("update [{0}] set [PermissionEntityGroup_ID] = {1} where [PermissionEntityID] = {2}", "PermissionEntity", (int)EntityGroup.Settings, (int)Entity.AppointmentEmptyBlockModels));
         }
 
-        [OpusDB(1180, OpusAppVer.Opus60, 1180, OpusBuild.OpusAll)]
+        [OpusDB(1180, OpusAppVer.Opus60, 1180, OPUS.Main.OpusBuild.General)]
         public void Update1180()
         {
             DM.CreateSP("SelectAppointmentEmptyBlockList2");
         }
 
-        [OpusDB(1181, OpusAppVer.Opus60, 1181, OpusBuild.OpusAll)]
+        [OpusDB(1181, OpusAppVer.Opus60, 1181, OPUS.Main.OpusBuild.General)]
         public void Update1181()
         {
             DM.CreateSP("DeleteRecordTextView");
@@ -288,7 +288,7 @@ namespace OPUS.DataAccess
             DM.CreateView("Business");
         }
 
-        [OpusDB(1182, OpusAppVer.Opus60, 1182, OpusBuild.OpusAll)]
+        [OpusDB(1182, OpusAppVer.Opus60, 1182, OPUS.Main.OpusBuild.General)]
         public void Update1182()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.AppointmentEmptyBlockModels, true);
@@ -296,7 +296,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.Account, true);
         }
 
-        [OpusDB(1183, OpusAppVer.Opus60, 1183, OpusBuild.OpusAll)]
+        [OpusDB(1183, OpusAppVer.Opus60, 1183, OPUS.Main.OpusBuild.General)]
         public void Update1183()
         {
             // The column is altered before the procedures that read and write BookingHistory are
@@ -322,7 +322,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1184, OpusAppVer.Opus60, 1184, OpusBuild.OpusAll)]
+        [OpusDB(1184, OpusAppVer.Opus60, 1184, OPUS.Main.OpusBuild.General)]
         public void Update1184()
         {
             /* Materials */
@@ -335,20 +335,20 @@ namespace OPUS.DataAccess
             DM.CreateSP("DeletelnkMaterialTreatmentCode");
         }
 
-        [OpusDB(1185, OpusAppVer.Opus60, 1185, OpusBuild.OpusAll)]
+        [OpusDB(1185, OpusAppVer.Opus60, 1185, OPUS.Main.OpusBuild.General)]
         public void Update1185()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["HealthField"],
                 (int)HealthField.MatricesAndWoodwedges, true);
         }
 
-        [OpusDB(1186, OpusAppVer.Opus60, 1186, OpusBuild.OpusAll)]
+        [OpusDB(1186, OpusAppVer.Opus60, 1186, OPUS.Main.OpusBuild.General)]
         public void Update1186()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1187, OpusAppVer.Opus60, 1187, OpusBuild.OpusAll)]
+        [OpusDB(1187, OpusAppVer.Opus60, 1187, OPUS.Main.OpusBuild.General)]
         public void Update1187()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.Patient, true);
@@ -356,7 +356,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.Settings, true);
         }
 
-        [OpusDB(1188, OpusAppVer.Opus60, 1188, OpusBuild.OpusAll)]
+        [OpusDB(1188, OpusAppVer.Opus60, 1188, OPUS.Main.OpusBuild.General)]
         public void Update1188()
         {
             // Both foreign keys are dropped by name, and nothing in this step recreates them.
@@ -365,7 +365,7 @@ namespace OPUS.DataAccess
             DM.DeleteConstraint(ConstraintType.ForeignKeyConstraint, "Treatment", "FK_Treatment_Liner_GUID");
         }
 
-        [OpusDB(1192, OpusAppVer.Opus60, 1192, OpusBuild.OpusAll)]
+        [OpusDB(1192, OpusAppVer.Opus60, 1192, OPUS.Main.OpusBuild.General)]
         public void Update1192()
         {
             // Each column is created only if it does not exist yet, so the step can run again on a
@@ -385,7 +385,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertBusiness");
         }
 
-        [OpusDB(1193, OpusAppVer.Opus60, 1193, OpusBuild.OpusAll)]
+        [OpusDB(1193, OpusAppVer.Opus60, 1193, OPUS.Main.OpusBuild.General)]
         public void Update1193()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["HealthField"],
@@ -401,20 +401,20 @@ namespace OPUS.DataAccess
                 (int)Entity.EmployeeErosionPrice, true);
         }
 
-        [OpusDB(1194, OpusAppVer.Opus60, 1194, OpusBuild.OpusAll)]
+        [OpusDB(1194, OpusAppVer.Opus60, 1194, OPUS.Main.OpusBuild.General)]
         public void Update1194()
         {
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB(1195, OpusAppVer.Opus60, 1195, OpusBuild.OpusAll)]
+        [OpusDB(1195, OpusAppVer.Opus60, 1195, OPUS.Main.OpusBuild.General)]
         public void Update1195()
         {
             DM.CreateSP("UpdateEmployee");
             DM.CreateSP("InsertEmployee");
         }
 
-        [OpusDB(1196, OpusAppVer.Opus60, 1196, OpusBuild.OpusAll)]
+        [OpusDB(1196, OpusAppVer.Opus60, 1196, OPUS.Main.OpusBuild.General)]
         public void Update1196()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"],
@@ -427,7 +427,7 @@ namespace OPUS.DataAccess
                 (int)Entity.LicenseXmlLayout, true);
         }
 
-        [OpusDB(1197, OpusAppVer.Opus60, 1197, OpusBuild.OpusAll)]
+        [OpusDB(1197, OpusAppVer.Opus60, 1197, OPUS.Main.OpusBuild.General)]
         public void Update1197()
         {
             DM.CreateField("Treatment", "Cement_GUID");
@@ -438,31 +438,31 @@ namespace OPUS.DataAccess
         /// This step is registered for the OpusMAO build only, unlike its neighbours, which target
         /// all builds.
         /// </summary>
-        [OpusDB(1198, OpusAppVer.Opus60, 1198, OpusBuild.OpusMAO)]
+        [OpusDB(1198, OpusAppVer.Opus60, 1198, OPUS.Main.OpusBuild.General)]
         public void Update1198()
         {
             DM.CreateSP("SelectRecordTextTables");
         }
 
-        [OpusDB(1199, OpusAppVer.Opus60, 1199, OpusBuild.OpusAll)]
+        [OpusDB(1199, OpusAppVer.Opus60, 1199, OPUS.Main.OpusBuild.General)]
         public void Update1199()
         {
             DM.CreateSP("SelectBookingDynamicByID");
         }
 
-        [OpusDB(1200, OpusAppVer.Opus60, 1200, OpusBuild.OpusAll)]
+        [OpusDB(1200, OpusAppVer.Opus60, 1200, OPUS.Main.OpusBuild.General)]
         public void Update1200()
         {
             DM.CreateView("Employee");
         }
 
-        [OpusDB(1201, OpusAppVer.Opus60, 1201, OpusBuild.OpusAll)]
+        [OpusDB(1201, OpusAppVer.Opus60, 1201, OPUS.Main.OpusBuild.General)]
         public void Update1201()
         {
             DM.CreateSP("SelectMaterialbondingByOCode");
         }
 
-        [OpusDB(1202, OpusAppVer.Opus60, 1202, OpusBuild.OpusAll)]
+        [OpusDB(1202, OpusAppVer.Opus60, 1202, OPUS.Main.OpusBuild.General)]
         public void Update1202()
         {
             DM.CreateView("Business");
@@ -471,43 +471,43 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Step 1203 makes no changes, so the sequence still reaches 1203 with nothing to do.
         /// </summary>
-        [OpusDB(1203, OpusAppVer.Opus60, 1203, OpusBuild.OpusAll)]
+        [OpusDB(1203, OpusAppVer.Opus60, 1203, OPUS.Main.OpusBuild.General)]
         public void Update1203()
         {
         }
         
-        [OpusDB(1204, OpusAppVer.Opus60, 1204, OpusBuild.OpusAll)]
+        [OpusDB(1204, OpusAppVer.Opus60, 1204, OPUS.Main.OpusBuild.General)]
         public void Update1204()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1205, OpusAppVer.Opus60, 1205, OpusBuild.OpusAll)]
+        [OpusDB(1205, OpusAppVer.Opus60, 1205, OPUS.Main.OpusBuild.General)]
         public void Update1205()
         {
             DM.CreateSP("UpdateHealth");
             DM.CreateSP("UpdateHealthProp");
         }
 
-        [OpusDB(1206, OpusAppVer.Opus60, 1206, OpusBuild.OpusAll)]
+        [OpusDB(1206, OpusAppVer.Opus60, 1206, OPUS.Main.OpusBuild.General)]
         public void Update1206()
         {
             DM.CreateSP("InsertMaterialItem");
         }
 
-        [OpusDB(1207, OpusAppVer.Opus60, 1207, OpusBuild.OpusAll)]
+        [OpusDB(1207, OpusAppVer.Opus60, 1207, OPUS.Main.OpusBuild.General)]
         public void Update1207()
         {
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB(1208, OpusAppVer.Opus60, 1208, OpusBuild.OpusAll)]
+        [OpusDB(1208, OpusAppVer.Opus60, 1208, OPUS.Main.OpusBuild.General)]
         public void Update1208()
         {
             DM.CreateSP("SelectMainDataControlFiller");
         }
 
-        [OpusDB(1209, OpusAppVer.Opus60, 1209, OpusBuild.OpusAll)]
+        [OpusDB(1209, OpusAppVer.Opus60, 1209, OPUS.Main.OpusBuild.General)]
         public void Update1209()
         {
             DM.CreateSP("SelectEmptyWorkingHour");
@@ -516,20 +516,20 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This step is registered for the OpusOrtopi build only.
         /// </summary>
-        [OpusDB(1210, OpusAppVer.Opus60, 1210, OpusBuild.OpusOrtopi)]
+        [OpusDB(1210, OpusAppVer.Opus60, 1210, OPUS.Main.OpusBuild.General)]
         public void Update1210()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["HealthField"],
                 (int)HealthField.BracketsBands, true);
         }
 
-        [OpusDB(1211, OpusAppVer.Opus60, 1211, OpusBuild.OpusAll)]
+        [OpusDB(1211, OpusAppVer.Opus60, 1211, OPUS.Main.OpusBuild.General)]
         public void Update1211()
         {
             DM.CreateIndex("Journal", "IX_Journal_REFTBID");
         }
 
-        [OpusDB(1212, OpusAppVer.Opus60, 1212, OpusBuild.OpusAll)]
+        [OpusDB(1212, OpusAppVer.Opus60, 1212, OPUS.Main.OpusBuild.General)]
         public void Update1212()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"], 102, true);
@@ -537,38 +537,38 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 102, true);
         }
 
-        [OpusDB(1213, OpusAppVer.Opus60, 1213, OpusBuild.OpusAll)]
+        [OpusDB(1213, OpusAppVer.Opus60, 1213, OPUS.Main.OpusBuild.General)]
         public void Update1213()
         {
             DM.RunConvert("Convert6088_PlannerNote");
         }
 
-        [OpusDB(1214, OpusAppVer.Opus60, 1214, OpusBuild.OpusAll)]
+        [OpusDB(1214, OpusAppVer.Opus60, 1214, OPUS.Main.OpusBuild.General)]
         public void Update1214()
         {
             DM.RunConvert("Convert6069_TimeAvtaleToAbsenteeCancelled");
         }
 
-        [OpusDB(1215, OpusAppVer.Opus60, 1215, OpusBuild.OpusAll)]
+        [OpusDB(1215, OpusAppVer.Opus60, 1215, OPUS.Main.OpusBuild.General)]
         public void Update1215()
         {
             DM.RunConvert("Convert6071_TimeAvtaleToAbsenteeCancelledStatistics");
         }
 
-        [OpusDB(1216, OpusAppVer.Opus60, 1216, OpusBuild.OpusAll)]
+        [OpusDB(1216, OpusAppVer.Opus60, 1216, OPUS.Main.OpusBuild.General)]
         public void Update1216()
         {
             DM.CreateSP("SelectRecallSetupByPatientID");
         }
 
-        [OpusDB(1217, OpusAppVer.Opus60, 1217, OpusBuild.OpusAll)]
+        [OpusDB(1217, OpusAppVer.Opus60, 1217, OPUS.Main.OpusBuild.General)]
         public void Update1217()
         {
             //Resource
             DM.CreateSP("SelectResourceList");
         }
 
-        [OpusDB(1218, OpusAppVer.Opus60, 1218, OpusBuild.OpusAll)]
+        [OpusDB(1218, OpusAppVer.Opus60, 1218, OPUS.Main.OpusBuild.General)]
         public void Update1218()
         {
             DM.CreateSP("InsertResource");
@@ -582,13 +582,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectBookingDynamic");
         }
 
-        [OpusDB(1219, OpusAppVer.Opus60, 1219, OpusBuild.OpusAll)]
+        [OpusDB(1219, OpusAppVer.Opus60, 1219, OPUS.Main.OpusBuild.General)]
         public void Update1219()
         {
             DM.CreateSP("SelectHealthFullByPatientID");
         }
 
-        [OpusDB(1220, OpusAppVer.Opus60, 1220, OpusBuild.OpusAll)]
+        [OpusDB(1220, OpusAppVer.Opus60, 1220, OPUS.Main.OpusBuild.General)]
         public void Update1220()
         {
             DM.CreateSP("SelectEmployeeByID");
@@ -598,14 +598,14 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateEmployee");
         }
 
-        [OpusDB(1221, OpusAppVer.Opus60, 1221, OpusBuild.OpusAll)]
+        [OpusDB(1221, OpusAppVer.Opus60, 1221, OPUS.Main.OpusBuild.General)]
         public void Update1221()
         {
             DM.CreateSP("SelectHealthFullByPatientID");
             DM.CreateSP("UpdateHealth");
         }
 
-        [OpusDB(1222, OpusAppVer.Opus60, 1222, OpusBuild.OpusAll)]
+        [OpusDB(1222, OpusAppVer.Opus60, 1222, OPUS.Main.OpusBuild.General)]
         public void Update1222()
         {
             //workday
@@ -613,7 +613,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1223, OpusAppVer.Opus60, 1223, OpusBuild.OpusAll)]
+        [OpusDB(1223, OpusAppVer.Opus60, 1223, OPUS.Main.OpusBuild.General)]
         public void Update1223()
         {
             // Each check constraint is dropped and then created again, so the definition the
@@ -626,20 +626,20 @@ namespace OPUS.DataAccess
             DM.CreateCheckConstraint("Planner", "CHK_Planner_TimePeriod");
         }
 
-        [OpusDB(1224, OpusAppVer.Opus60, 1224, OpusBuild.OpusAll)]
+        [OpusDB(1224, OpusAppVer.Opus60, 1224, OPUS.Main.OpusBuild.General)]
         public void Update1224()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 176, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 177, true);
         }
 
-        [OpusDB(1225, OpusAppVer.Opus60, 1225, OpusBuild.OpusAll)]
+        [OpusDB(1225, OpusAppVer.Opus60, 1225, OPUS.Main.OpusBuild.General)]
         public void Update1225()
         {
             DM.CreateSP("SelectHealthFullByPatientID");
         }
 
-        [OpusDB(1227, OpusAppVer.Opus60, 1227, OpusBuild.OpusAll)]
+        [OpusDB(1227, OpusAppVer.Opus60, 1227, OPUS.Main.OpusBuild.General)]
         public void Update1227()
         {
             // The text change applies only to the Swedish build. Other builds still run this step
@@ -650,7 +650,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1228, OpusAppVer.Opus60, 1228, OpusBuild.OpusAll)]
+        [OpusDB(1228, OpusAppVer.Opus60, 1228, OPUS.Main.OpusBuild.General)]
         public void Update1228()
         {
             //delete the constraint
@@ -672,13 +672,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectPlannerList");
         }
 
-        [OpusDB(1229, OpusAppVer.Opus60, 1229, OpusBuild.OpusAll)]
+        [OpusDB(1229, OpusAppVer.Opus60, 1229, OPUS.Main.OpusBuild.General)]
         public void Update1229()
         {
             DM.CreateSP("UpdateActorGroup");
         }
 
-        [OpusDB(1230, OpusAppVer.Opus60, 1230, OpusBuild.OpusAll)]
+        [OpusDB(1230, OpusAppVer.Opus60, 1230, OPUS.Main.OpusBuild.General)]
         public void Update1230()
         {
             DM.CreateSP("SelectHealthField");
@@ -688,7 +688,7 @@ namespace OPUS.DataAccess
         /// This step is registered for the OpusInternal build only, and every schema change in it
         /// checks for existing columns first.
         /// </summary>
-        [OpusDB(1231, OpusAppVer.Opus60, 1231, OpusBuild.OpusInternal)]
+        [OpusDB(1231, OpusAppVer.Opus60, 1231, OPUS.Main.OpusBuild.Internal)]
         public void Update1231()
         {
             // The User_ID column and its foreign key are created together only when the column is
@@ -725,14 +725,14 @@ namespace OPUS.DataAccess
 
         #region continuous edit
 
-        [OpusDB(1233, OpusAppVer.Opus60, 1233, OpusBuild.OpusAll)]
+        [OpusDB(1233, OpusAppVer.Opus60, 1233, OPUS.Main.OpusBuild.General)]
         public void Update1233()
         {
             DM.CreateSP("SelectPlannerList");
             DM.CreateSP("SelectPlannerByID");
         }
 
-        [OpusDB(1234, OpusAppVer.Opus60, 1234, OpusBuild.OpusAll)]
+        [OpusDB(1234, OpusAppVer.Opus60, 1234, OPUS.Main.OpusBuild.General)]
         public void Update1234()
         {
             DM.CreateSP("SelectGhostBookingDynamic");

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// third attribute arguments, e.g. Update1317 with 1317 and 1317. The edition tag says
         /// which build the step applies to.
         /// </summary>
-        [OpusDB((short)1317, OpusAppVer.Opus60, (short)1317, OpusBuild.Common)]
+        [OpusDB((short)1317, OpusAppVer.Opus60, (short)1317, OPUS.Main.OpusBuild.General)]
         public void Update1317()
         {
             // For an int-backed enum, GetHashCode returns the member's numeric value, so this
@@ -19,14 +19,14 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CreatePCHarmonikaReport.GetHashCode(), true);
         }
 
-        [OpusDB((short)1318, OpusAppVer.Opus60, (short)1318, OpusBuild.DentalCare)]
+        [OpusDB((short)1318, OpusAppVer.Opus60, (short)1318, OPUS.Main.OpusBuild.General)]
         public void Update1318()
         {
             // This is the only DentalCare step here, so other editions keep SFNo as it was.
             DM.UpdateField("BusinessActor", "SFNo", FieldType.opVarchar, 20);
         }
 
-        [OpusDB((short)1319, OpusAppVer.Opus60, (short)1319, OpusBuild.Common)]
+        [OpusDB((short)1319, OpusAppVer.Opus60, (short)1319, OPUS.Main.OpusBuild.General)]
         public void Update1319()
         {
             DM.CreateSP("SelectEmployeeByID");
@@ -34,38 +34,38 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateEmployee");
         }
 
-        [OpusDB((short)1320, OpusAppVer.Opus60, (short)1320, OpusBuild.Common)]
+        [OpusDB((short)1320, OpusAppVer.Opus60, (short)1320, OPUS.Main.OpusBuild.General)]
         public void Update1320()
         {
             DM.CreateSP("InsertMaterialItem");
         }
 
-        [OpusDB((short)1321, OpusAppVer.Opus60, (short)1321, OpusBuild.Common)]
+        [OpusDB((short)1321, OpusAppVer.Opus60, (short)1321, OPUS.Main.OpusBuild.General)]
         public void Update1321()
         {
             DM.CreateView("Worker");
         }
 
-        [OpusDB((short)1322, OpusAppVer.Opus60, (short)1322, OpusBuild.Common)]
+        [OpusDB((short)1322, OpusAppVer.Opus60, (short)1322, OPUS.Main.OpusBuild.General)]
         public void Update1322()
         {
             // 4000 stays below the 8000-byte limit for a sized varchar column.
             DM.UpdateField("HealthProp", "PropNB", FieldType.opVarchar, 4000);
         }
 
-        [OpusDB((short)1323, OpusAppVer.Opus60, (short)1323, OpusBuild.Common)]
+        [OpusDB((short)1323, OpusAppVer.Opus60, (short)1323, OPUS.Main.OpusBuild.General)]
         public void Update1323()
         {
             DM.CreateView("ViewPrices");
         }
 
-        [OpusDB((short)1324, OpusAppVer.Opus60, (short)1324, OpusBuild.Common)]
+        [OpusDB((short)1324, OpusAppVer.Opus60, (short)1324, OPUS.Main.OpusBuild.General)]
         public void Update1324()
         {
             DM.CreateView("TreatmentView");
         }
 
-        [OpusDB((short)1325, OpusAppVer.Opus60, (short)1325, OpusBuild.Common)]
+        [OpusDB((short)1325, OpusAppVer.Opus60, (short)1325, OPUS.Main.OpusBuild.General)]
         public void Update1325()
         {
             // Settings 180 to 184 are refreshed one per step, in 1325 and 1335 to 1338. Each ID is
@@ -73,26 +73,26 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 180, true);
         }
 
-        [OpusDB((short)1326, OpusAppVer.Opus60, (short)1326, OpusBuild.Common)]
+        [OpusDB((short)1326, OpusAppVer.Opus60, (short)1326, OPUS.Main.OpusBuild.General)]
         public void Update1326()
         {
             DM.RunConvert("Convert6036JournalTakstid");
         }
 
-        [OpusDB((short)1327, OpusAppVer.Opus60, (short)1327, OpusBuild.Common)]
+        [OpusDB((short)1327, OpusAppVer.Opus60, (short)1327, OPUS.Main.OpusBuild.General)]
         public void Update1327()
         {
             DM.CreateSP("SelectWorkPeriodList");
             DM.CreateSP("SelectWorkPeriodDynamic");
         }
 
-        [OpusDB((short)1328, OpusAppVer.Opus60, (short)1328, OpusBuild.Common)]
+        [OpusDB((short)1328, OpusAppVer.Opus60, (short)1328, OPUS.Main.OpusBuild.General)]
         public void Update1328()
         {
             DM.CreateSP("SelectEmptyResource");
         }
 
-        [OpusDB((short)1329, OpusAppVer.Opus60, (short)1329, OpusBuild.Common)]
+        [OpusDB((short)1329, OpusAppVer.Opus60, (short)1329, OPUS.Main.OpusBuild.General)]
         public void Update1329()
         {
             // Each column is added only when absent, so a database that already has it does not
@@ -103,14 +103,14 @@ namespace OPUS.DataAccess
                 DM.CreateField("TrygdeTakster", "InsuranceSystem");            
         }
 
-        [OpusDB((short)1330, OpusAppVer.Opus60, (short)1330, OpusBuild.Common)]
+        [OpusDB((short)1330, OpusAppVer.Opus60, (short)1330, OPUS.Main.OpusBuild.General)]
         public void Update1330()
         {
             // The same procedure name is passed to CreateSP again in steps 1332, 1359 and 1363.
             DM.CreateSP("SelectRecordTextTables");
         }
 
-        [OpusDB((short)1331, OpusAppVer.Opus60, (short)1331, OpusBuild.Common)]
+        [OpusDB((short)1331, OpusAppVer.Opus60, (short)1331, OPUS.Main.OpusBuild.General)]
         public void Update1331()
         {
             DM.CreateView("ViewBookingPeriod");
@@ -121,69 +121,69 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectEmptyBlock");
         }
 
-        [OpusDB((short)1332, OpusAppVer.Opus60, (short)1332, OpusBuild.Common)]
+        [OpusDB((short)1332, OpusAppVer.Opus60, (short)1332, OPUS.Main.OpusBuild.General)]
         public void Update1332()
         {
             DM.CreateSP("SelectRecordTextTables");
         }
 
-        [OpusDB((short)1333, OpusAppVer.Opus60, (short)1333, OpusBuild.Common)]
+        [OpusDB((short)1333, OpusAppVer.Opus60, (short)1333, OPUS.Main.OpusBuild.General)]
         public void Update1333()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PriceList", "InsuranceSystem"))
                 DM.CreateField("PriceList", "InsuranceSystem");
         }
 
-        [OpusDB((short)1334, OpusAppVer.Opus60, (short)1334, OpusBuild.Common)]
+        [OpusDB((short)1334, OpusAppVer.Opus60, (short)1334, OPUS.Main.OpusBuild.General)]
         public void Update1334()
         {
 
         }
 
-        [OpusDB((short)1335, OpusAppVer.Opus60, (short)1335, OpusBuild.Common)]
+        [OpusDB((short)1335, OpusAppVer.Opus60, (short)1335, OPUS.Main.OpusBuild.General)]
         public void Update1335()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 181, true);
         }
 
-        [OpusDB((short)1336, OpusAppVer.Opus60, (short)1336, OpusBuild.Common)]
+        [OpusDB((short)1336, OpusAppVer.Opus60, (short)1336, OPUS.Main.OpusBuild.General)]
         public void Update1336()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 182, true);
         }
 
-        [OpusDB((short)1337, OpusAppVer.Opus60, (short)1337, OpusBuild.Common)]
+        [OpusDB((short)1337, OpusAppVer.Opus60, (short)1337, OPUS.Main.OpusBuild.General)]
         public void Update1337()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 183, true);
         }
 
-        [OpusDB((short)1338, OpusAppVer.Opus60, (short)1338, OpusBuild.Common)]
+        [OpusDB((short)1338, OpusAppVer.Opus60, (short)1338, OPUS.Main.OpusBuild.General)]
         public void Update1338()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 184, true);
         }
 
-        [OpusDB((short)1339, OpusAppVer.Opus60, (short)1339, OpusBuild.Common)]
+        [OpusDB((short)1339, OpusAppVer.Opus60, (short)1339, OPUS.Main.OpusBuild.General)]
         public void Update1339()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.ExportOPUSDataLog.GetHashCode(), true);
         }
 
-        [OpusDB((short)1340, OpusAppVer.Opus60, (short)1340, OpusBuild.Common)]
+        [OpusDB((short)1340, OpusAppVer.Opus60, (short)1340, OPUS.Main.OpusBuild.General)]
         public void Update1340()
         {
             DM.CreateSP("SelectEmptyEmployee");
         }
 
-        [OpusDB((short)1341, OpusAppVer.Opus60, (short)1341, OpusBuild.Common)]
+        [OpusDB((short)1341, OpusAppVer.Opus60, (short)1341, OPUS.Main.OpusBuild.General)]
         public void Update1341()
         {
             DM.CreateSP("SelectBookingByID");
             DM.CreateSP("DeleteBooking");
         }
 
-        [OpusDB((short)1342, OpusAppVer.Opus60, (short)1342, OpusBuild.Common)]
+        [OpusDB((short)1342, OpusAppVer.Opus60, (short)1342, OPUS.Main.OpusBuild.General)]
         public void Update1342()
         {
             // Keep the column ahead of the procedures. A procedure that names a missing column of
@@ -193,7 +193,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePriceListView");
         }
 
-        [OpusDB((short)1343, OpusAppVer.Opus60, (short)1343, OpusBuild.Common)]
+        [OpusDB((short)1343, OpusAppVer.Opus60, (short)1343, OPUS.Main.OpusBuild.General)]
         public void Update1343()
         {
             DM.CreateView("PriceListWithPriceView");
@@ -203,7 +203,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectPriceListViewByPriceListID");
         }
 
-        [OpusDB((short)1344, OpusAppVer.Opus60, (short)1344, OpusBuild.Common)]
+        [OpusDB((short)1344, OpusAppVer.Opus60, (short)1344, OPUS.Main.OpusBuild.General)]
         public void Update1344()
         {
             #region Journal
@@ -324,25 +324,25 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)1345, OpusAppVer.Opus60, (short)1345, OpusBuild.Common)]
+        [OpusDB((short)1345, OpusAppVer.Opus60, (short)1345, OPUS.Main.OpusBuild.General)]
         public void Update1345()
         {
             DM.CreateSP("CreateNewPriceList");
         }
 
-        [OpusDB((short)1346, OpusAppVer.Opus60, (short)1346, OpusBuild.Common)]
+        [OpusDB((short)1346, OpusAppVer.Opus60, (short)1346, OPUS.Main.OpusBuild.General)]
         public void Update1346()
         {
             DM.CreateSP("SelectNewCustomerNo");
         }
 
-        [OpusDB((short)1347, OpusAppVer.Opus60, (short)1347, OpusBuild.Common)]
+        [OpusDB((short)1347, OpusAppVer.Opus60, (short)1347, OPUS.Main.OpusBuild.General)]
         public void Update1347()
         {
             DM.CreateSP("CreateNewPriceList");
         }
 
-        [OpusDB((short)1348, OpusAppVer.Opus60, (short)1348, OpusBuild.Common)]
+        [OpusDB((short)1348, OpusAppVer.Opus60, (short)1348, OPUS.Main.OpusBuild.General)]
         public void Update1348()
         {
             DM.CreateSP("SelectEmptyResource");
@@ -350,7 +350,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB((short)1349, OpusAppVer.Opus60, (short)1349, OpusBuild.Common)]
+        [OpusDB((short)1349, OpusAppVer.Opus60, (short)1349, OPUS.Main.OpusBuild.General)]
         public void Update1349()
         {
             // For tables, the table name is passed as both arguments to ObjectExist, as in steps
@@ -361,33 +361,33 @@ namespace OPUS.DataAccess
                 DM.CreateTable("ScheduledTaskTrigger");
         }
 
-        [OpusDB((short)1350, OpusAppVer.Opus60, (short)1350, OpusBuild.Common)]
+        [OpusDB((short)1350, OpusAppVer.Opus60, (short)1350, OPUS.Main.OpusBuild.General)]
         public void Update1350()
         {
             DM.CreateSP("InsertRecallSetting");
             DM.CreateSP("UpdateRecallSetting");
         }
 
-        [OpusDB((short)1351, OpusAppVer.Opus60, (short)1351, OpusBuild.Common)]
+        [OpusDB((short)1351, OpusAppVer.Opus60, (short)1351, OPUS.Main.OpusBuild.General)]
         public void Update1351()
         {
             DM.CreateView("TreatmentInsuranceView");
         }
 
-        [OpusDB((short)1352, OpusAppVer.Opus60, (short)1352, OpusBuild.Common)]
+        [OpusDB((short)1352, OpusAppVer.Opus60, (short)1352, OPUS.Main.OpusBuild.General)]
         public void Update1352()
         {
             if (!DM.ObjectExist(ObjectType.Table, "TJournal", "TJournal"))
                 DM.CreateTable("TJournal");            
         }
 
-        [OpusDB((short)1353, OpusAppVer.Opus60, (short)1353, OpusBuild.Common)]
+        [OpusDB((short)1353, OpusAppVer.Opus60, (short)1353, OPUS.Main.OpusBuild.General)]
         public void Update1353()
         {
             DM.CreateSP("UpdatePriceListView");
         }
 
-        [OpusDB((short)1354, OpusAppVer.Opus60, (short)1354, OpusBuild.Common)]
+        [OpusDB((short)1354, OpusAppVer.Opus60, (short)1354, OPUS.Main.OpusBuild.General)]
         public void Update1354()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PatientActor", "EUCertificateNo"))
@@ -401,7 +401,7 @@ namespace OPUS.DataAccess
         /// add columns to them (1377, 1381, 1387) carry the same OpusPlus tag, so they apply to the
         /// same edition that has these tables.
         /// </summary>
-        [OpusDB((short)1355, OpusAppVer.Opus60, (short)1355, OpusBuild.OpusPlus)]
+        [OpusDB((short)1355, OpusAppVer.Opus60, (short)1355, OPUS.Main.OpusBuild.General)]
         public void Update1355()
         {
             DM.CreateTable("SeFKPatientActor");
@@ -411,7 +411,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("SeClaimMessageTreatments");
         }
 
-        [OpusDB((short)1357, OpusAppVer.Opus60, (short)1357, OpusBuild.Common)]
+        [OpusDB((short)1357, OpusAppVer.Opus60, (short)1357, OPUS.Main.OpusBuild.General)]
         public void Update1357()
         {
             // Each code ID (103, 104, 105) is refreshed in ItemCode and then in TreatmentCode, one
@@ -424,14 +424,14 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 105, true);
         }
 
-        [OpusDB((short)1358, OpusAppVer.Opus60, (short)1358, OpusBuild.OpusPlus)]
+        [OpusDB((short)1358, OpusAppVer.Opus60, (short)1358, OPUS.Main.OpusBuild.General)]
         public void Update1358()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeReferencePriceList", "SeReferencePriceListGUID"))
                 DM.CreateTable("SeReferencePriceList");
         }
 
-        [OpusDB((short)1359, OpusAppVer.Opus60, (short)1359, OpusBuild.Common)]
+        [OpusDB((short)1359, OpusAppVer.Opus60, (short)1359, OPUS.Main.OpusBuild.General)]
         public void Update1359()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Treatment", "Insurance2_GUID"))
@@ -446,38 +446,38 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectRecordTextTables");
         }
 
-        [OpusDB((short)1360, OpusAppVer.Opus60, (short)1360, OpusBuild.Common)]
+        [OpusDB((short)1360, OpusAppVer.Opus60, (short)1360, OPUS.Main.OpusBuild.General)]
         public void Update1360()
         {
             DM.CreateView("BPatient");
             DM.CreateView("Patient");
         }
 
-        [OpusDB((short)1361, OpusAppVer.Opus60, (short)1361, OpusBuild.Common)]
+        [OpusDB((short)1361, OpusAppVer.Opus60, (short)1361, OPUS.Main.OpusBuild.General)]
         public void Update1361()
         {
             DM.CreateTable("Certificate");
         }
 
-        [OpusDB((short)1362, OpusAppVer.Opus60, (short)1362, OpusBuild.Common)]
+        [OpusDB((short)1362, OpusAppVer.Opus60, (short)1362, OPUS.Main.OpusBuild.General)]
         public void Update1362()
         {
             DM.CreateSP("SelectMainDataControlFiller");
         }
 
-        [OpusDB((short)1363, OpusAppVer.Opus60, (short)1363, OpusBuild.Common)]
+        [OpusDB((short)1363, OpusAppVer.Opus60, (short)1363, OPUS.Main.OpusBuild.General)]
         public void Update1363()
         {
             DM.CreateSP("SelectRecordTextTables");
         }
 
-        [OpusDB((short)1364, OpusAppVer.Opus60, (short)1364, OpusBuild.OpusPlus)]
+        [OpusDB((short)1364, OpusAppVer.Opus60, (short)1364, OPUS.Main.OpusBuild.General)]
         public void Update1364()
         {
 
         }
 
-        [OpusDB((short)1366, OpusAppVer.Opus60, (short)1366, OpusBuild.Common)]
+        [OpusDB((short)1366, OpusAppVer.Opus60, (short)1366, OPUS.Main.OpusBuild.General)]
         public void Update1366()
         {
             // ExportOPUSDataLog was also refreshed in step 1339.
@@ -485,13 +485,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.EditTreatmentPlan.GetHashCode(), true);
         }
 
-        [OpusDB((short)1367, OpusAppVer.Opus60, (short)1367, OpusBuild.Common)]
+        [OpusDB((short)1367, OpusAppVer.Opus60, (short)1367, OPUS.Main.OpusBuild.General)]
         public void Update1367()
         {
             DM.CreateView("TreatmentInsuranceView2");
         }
 
-        [OpusDB((short)1368, OpusAppVer.Opus60, (short)1368, OpusBuild.Common)]
+        [OpusDB((short)1368, OpusAppVer.Opus60, (short)1368, OPUS.Main.OpusBuild.General)]
         public void Update1368()
         {
             // The column's stored type is read first so the conversion runs only when Tekst is not
@@ -502,19 +502,19 @@ namespace OPUS.DataAccess
                 DM.UpdateField("rptTekster", "Tekst", FieldType.opNtext);
         }
 
-        [OpusDB((short)1369, OpusAppVer.Opus60, (short)1369, OpusBuild.Common)]
+        [OpusDB((short)1369, OpusAppVer.Opus60, (short)1369, OPUS.Main.OpusBuild.General)]
         public void Update1369()
         {
             DM.CreateSP("DeleteBooking");
         }
 
-        [OpusDB((short)1370, OpusAppVer.Opus60, (short)1370, OpusBuild.OpusBilling)]
+        [OpusDB((short)1370, OpusAppVer.Opus60, (short)1370, OPUS.Main.OpusBuild.General)]
         public void Update1370()
         {
             DM.CreateSP("UpdateEmployeeInt");
         }
 
-        [OpusDB((short)1372, OpusAppVer.Opus60, (short)1372, OpusBuild.Common)]
+        [OpusDB((short)1372, OpusAppVer.Opus60, (short)1372, OPUS.Main.OpusBuild.General)]
         public void Update1372()
         {
             // Both views were first created in steps 1351 and 1367 and are created again here in
@@ -523,7 +523,7 @@ namespace OPUS.DataAccess
             DM.CreateView("TreatmentInsuranceView2");
         }
 
-        [OpusDB((short)1373, OpusAppVer.Opus60, (short)1373, OpusBuild.Common)]
+        [OpusDB((short)1373, OpusAppVer.Opus60, (short)1373, OPUS.Main.OpusBuild.General)]
         public void Update1373()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Journal", "DiagnosisCode"))
@@ -532,14 +532,14 @@ namespace OPUS.DataAccess
                 DM.CreateField("Journal", "ToothPosition");
         }
 
-        [OpusDB((short)1374, OpusAppVer.Opus60, (short)1374, OpusBuild.Common)]
+        [OpusDB((short)1374, OpusAppVer.Opus60, (short)1374, OPUS.Main.OpusBuild.General)]
         public void Update1374()
         {
             if (!DM.ObjectExist(ObjectType.Column, "User", "PersonalIdentityNumber"))
                 DM.CreateField("User", "PersonalIdentityNumber");
         }
 
-        [OpusDB((short)1375, OpusAppVer.Opus60, (short)1375, OpusBuild.Common)]
+        [OpusDB((short)1375, OpusAppVer.Opus60, (short)1375, OPUS.Main.OpusBuild.General)]
         public void Update1375()
         {
             DM.CreateSP("SelectUserByID");
@@ -549,14 +549,14 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateUser");
         }
 
-        [OpusDB((short)1376, OpusAppVer.Opus60, (short)1376, OpusBuild.Common)]
+        [OpusDB((short)1376, OpusAppVer.Opus60, (short)1376, OPUS.Main.OpusBuild.General)]
         public void Update1376()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Journal", "TechnicanAmount"))
                 DM.CreateField("Journal", "TechnicanAmount");
         }
 
-        [OpusDB((short)1377, OpusAppVer.Opus60, (short)1377, OpusBuild.OpusPlus)]
+        [OpusDB((short)1377, OpusAppVer.Opus60, (short)1377, OPUS.Main.OpusBuild.General)]
         public void Update1377()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "Submitted"))
@@ -576,7 +576,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("SeClaimMessageTreatments", "Record_ID");
         }
 
-        [OpusDB((short)1380, OpusAppVer.Opus60, (short)1380, OpusBuild.Common)]
+        [OpusDB((short)1380, OpusAppVer.Opus60, (short)1380, OPUS.Main.OpusBuild.General)]
         public void Update1380()
         {
             string sql = string.Empty;
@@ -595,7 +595,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CalendarBookingView.GetHashCode(), true);
         }
 
-        [OpusDB((short)1381, OpusAppVer.Opus60, (short)1381, OpusBuild.OpusPlus)]
+        [OpusDB((short)1381, OpusAppVer.Opus60, (short)1381, OPUS.Main.OpusBuild.General)]
         public void Update1381()
         {
             DM.UpdateField("SeClaimMessage", "ClaimID", FieldType.opVarchar, 50);
@@ -611,13 +611,13 @@ namespace OPUS.DataAccess
                 DM.CreateField("SeClaimMessageTreatments", "SubmitResultComment");
         }
 
-        [OpusDB((short)1383, OpusAppVer.Opus60, (short)1383, OpusBuild.OpusPlus)]
+        [OpusDB((short)1383, OpusAppVer.Opus60, (short)1383, OPUS.Main.OpusBuild.General)]
         public void Update1383()
         {
             DM.RunConvert("Convert6360_RefHonToTechnicianAmount");
         }
 
-        [OpusDB((short)1384, OpusAppVer.Opus60, (short)1384, OpusBuild.OpusLab)]
+        [OpusDB((short)1384, OpusAppVer.Opus60, (short)1384, OPUS.Main.OpusBuild.General)]
         public void Update1384()
         {
             // Step 1383 runs a similarly named conversion for OpusPlus, and this one is tagged
@@ -625,20 +625,20 @@ namespace OPUS.DataAccess
             DM.RunConvert("Convert6361_RefHonToTechnicianAmount");
         }
 
-        [OpusDB((short)1386, OpusAppVer.Opus60, (short)1386, OpusBuild.Common)]
+        [OpusDB((short)1386, OpusAppVer.Opus60, (short)1386, OPUS.Main.OpusBuild.General)]
         public void Update1386()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.SendedSMSLog.GetHashCode(), true);
         }
 
-        [OpusDB((short)1387, OpusAppVer.Opus60, (short)1387, OpusBuild.OpusPlus)]
+        [OpusDB((short)1387, OpusAppVer.Opus60, (short)1387, OPUS.Main.OpusBuild.General)]
         public void Update1387()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "RequestID"))
                 DM.CreateField("SeClaimMessage", "RequestID");
         }
 
-        [OpusDB((short)1389, OpusAppVer.Opus60, (short)1389, OpusBuild.OpusPlus)]
+        [OpusDB((short)1389, OpusAppVer.Opus60, (short)1389, OPUS.Main.OpusBuild.General)]
         public void Update1389()
         {
             if (!DM.ObjectExist(ObjectType.Table, "SeFKResponseMessage", "SeFKResponseMessage"))
@@ -646,7 +646,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB((short)1391, OpusAppVer.Opus60, (short)1391, OpusBuild.Common)]
+        [OpusDB((short)1391, OpusAppVer.Opus60, (short)1391, OPUS.Main.OpusBuild.General)]
         public void Update1391()
         {
             // The permission group is refreshed before the entities. Keep that order if these
@@ -660,7 +660,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB((short)1392, OpusAppVer.Opus60, (short)1392, OpusBuild.Common)]
+        [OpusDB((short)1392, OpusAppVer.Opus60, (short)1392, OPUS.Main.OpusBuild.General)]
         public void Update1392()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Treatment", "Insurance3_GUID"))
@@ -670,7 +670,7 @@ namespace OPUS.DataAccess
             DM.CreateView("RecordTextView");
         }
 
-        [OpusDB((short)1393, OpusAppVer.Opus60, (short)1393, OpusBuild.Common)]
+        [OpusDB((short)1393, OpusAppVer.Opus60, (short)1393, OPUS.Main.OpusBuild.General)]
         public void Update1393()
         {
             // This repeats both refreshes of step 1317 for the same two entities.

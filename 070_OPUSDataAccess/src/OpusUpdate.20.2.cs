@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Writes item code rows 110 and 111 and treatment code rows 114 and 115.
         /// </summary>
-        [OpusDB(1977, OpusAppVer.Opus70, 1977, OpusBuild.All)]
+        [OpusDB(1977, OpusAppVer.Opus70, 1977, OPUS.Main.OpusBuild.General)]
         public void Update1977()
         {
             this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["ItemCode"], 110, true);

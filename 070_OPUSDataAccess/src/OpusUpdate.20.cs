@@ -177,7 +177,7 @@ namespace OPUS.DataAccess
 
         #region ICAREA-2406 - Update Rates for Jaw Radiography
 
-        [OpusDB(2586, OpusAppVer.Opus71, 2586, OpusBuild.Build8)]
+        [OpusDB(2586, OpusAppVer.Opus71, 2586, OPUS.Main.OpusBuild.General)]
         public void Update2586()
         {
             // Only the listed reference rows within this one price list are changed. The quoted
@@ -216,7 +216,7 @@ namespace OPUS.DataAccess
                 DM.CreateIndex("SeDentalCareContractDiagnosis", "IX_SeDentalCareContractDiagnosis_SeDentalCareContract_ID");
         }
 
-        [OpusDB(2588, OpusAppVer.Opus71, 2588, OpusBuild.Build4)]
+        [OpusDB(2588, OpusAppVer.Opus71, 2588, OPUS.Main.OpusBuild.General)]
         public void Update2588()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 410, true);
@@ -322,7 +322,7 @@ namespace OPUS.DataAccess
         {
         }
 
-        [OpusDB(2610, OpusAppVer.Opus71, 2610, OpusBuild.Build4)]
+        [OpusDB(2610, OpusAppVer.Opus71, 2610, OPUS.Main.OpusBuild.General)]
         public void Update2610()
         {
             DM.CreateTable("BookingNotification");
@@ -331,7 +331,7 @@ namespace OPUS.DataAccess
         #endregion
 
         /*ICAREA-4283	Update calculator(BarnetannAar column) from new PEDstatistics.zip PD 2019— 20190701*/
-        [OpusDB(2611, OpusAppVer.Opus71, 2611, OpusBuild.Build8)]
+        [OpusDB(2611, OpusAppVer.Opus71, 2611, OPUS.Main.OpusBuild.General)]
         public void Update2611()
         {
             // Both columns are added before the procedure is created, so it can refer to them.
@@ -354,7 +354,7 @@ namespace OPUS.DataAccess
 
         #region Prices PDF
 
-        [OpusDB(2618, OpusAppVer.Opus71, 2618, OpusBuild.Build8)]
+        [OpusDB(2618, OpusAppVer.Opus71, 2618, OPUS.Main.OpusBuild.General)]
         public void Update2618()
         {
             DM.CreateView("PriceListView2");
@@ -379,7 +379,7 @@ namespace OPUS.DataAccess
         {
         }
 
-        [OpusDB(2626, OpusAppVer.Opus71, 2626, OpusBuild.Build2)]
+        [OpusDB(2626, OpusAppVer.Opus71, 2626, OPUS.Main.OpusBuild.General)]
         public void Update2626()
         {
             DM.CreateSP("SelectLicenseProfileXmlIntByLicenseProfileID");
@@ -479,7 +479,7 @@ namespace OPUS.DataAccess
         {
         }
 
-        [OpusDB(2632, OpusAppVer.Opus71, 2632, OpusBuild.Build4)]
+        [OpusDB(2632, OpusAppVer.Opus71, 2632, OPUS.Main.OpusBuild.General)]
         public void Update2632()
         {
             DM.CreateView("CustomerHistoryWithPeriods");
@@ -496,7 +496,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 413, true);
         }
 
-        [OpusDB(2635, OpusAppVer.Opus71, 2635, OpusBuild.Build4)]
+        [OpusDB(2635, OpusAppVer.Opus71, 2635, OPUS.Main.OpusBuild.General)]
         public void Update2635()
         {
             // Notifications are kept only for businesses that have the HelseNorge permission
@@ -677,7 +677,7 @@ namespace OPUS.DataAccess
         {
         }
 
-        [OpusDB(2656, OpusAppVer.Opus71, 2656, OpusBuild.Build4)]
+        [OpusDB(2656, OpusAppVer.Opus71, 2656, OPUS.Main.OpusBuild.General)]
         public void Update2656()
         {
         }
@@ -745,7 +745,7 @@ namespace OPUS.DataAccess
         }
 
         /* TBA NTFv5 */
-        [OpusDB(2668, OpusAppVer.Opus71, 2668, OpusBuild.Build4)]
+        [OpusDB(2668, OpusAppVer.Opus71, 2668, OPUS.Main.OpusBuild.General)]
         public void Update2668()
         {
             // The four tables are created before the special function runs, so it can use them.
@@ -763,7 +763,7 @@ namespace OPUS.DataAccess
             s.SpecialFunctionUpdateTba();
         }
 
-        [OpusDB(2669, OpusAppVer.Opus71, 2669, OpusBuild.Build4)]
+        [OpusDB(2669, OpusAppVer.Opus71, 2669, OPUS.Main.OpusBuild.General)]
         public void Update2669()
         {
             // Each table is checked by name, so a partly applied earlier run is completed rather

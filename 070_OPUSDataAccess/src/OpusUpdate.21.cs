@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
 {
     internal partial class OpusUpdate
     {
-        [OpusDB(2784, OpusAppVer.Opus71, 2784, OpusBuild.Main)]
+        [OpusDB(2784, OpusAppVer.Opus71, 2784, OPUS.Main.OpusBuild.General)]
         public void Update2784()
         {
             // If the ExternalService table is absent, the URL update is skipped rather than
@@ -21,18 +21,18 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2785, OpusAppVer.Opus71, 2785, OpusBuild.Release)]
+        [OpusDB(2785, OpusAppVer.Opus71, 2785, OPUS.Main.OpusBuild.General)]
         public void Update2785()
         {
             MSSQLDM.ExecuteSQL("UPDATE TbaServiceType SET Description = 'Parodonti' WHERE ServiceTypeGuid = '32608C8C-4E07-4BDE-A354-64F74AA5202F';");
         }
 
-        [OpusDB(2792, OpusAppVer.Opus71, 2792, OpusBuild.Generic)]
+        [OpusDB(2792, OpusAppVer.Opus71, 2792, OPUS.Main.OpusBuild.General)]
         public void Update2792()
         {
         }
 
-        [OpusDB(2793, OpusAppVer.Opus71, 2793, OpusBuild.Generic)]
+        [OpusDB(2793, OpusAppVer.Opus71, 2793, OPUS.Main.OpusBuild.General)]
         public void Update2793()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Computer", "Active"))
@@ -46,7 +46,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertComputer");
         }
 
-        [OpusDB(2794, OpusAppVer.Opus71, 2794, OpusBuild.Generic)]
+        [OpusDB(2794, OpusAppVer.Opus71, 2794, OPUS.Main.OpusBuild.General)]
         public void Update2794()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Recall", "EventValue"))
@@ -59,7 +59,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateRecall");
         }
 
-        [OpusDB(2795, OpusAppVer.Opus71, 2795, OpusBuild.Main)]
+        [OpusDB(2795, OpusAppVer.Opus71, 2795, OPUS.Main.OpusBuild.General)]
         public void Update2795()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MainActor", "HasTestNumber"))
@@ -76,7 +76,7 @@ namespace OPUS.DataAccess
             DM.RefreshViews();
         }
 
-        [OpusDB(2796, OpusAppVer.Opus71, 2796, OpusBuild.Generic)]
+        [OpusDB(2796, OpusAppVer.Opus71, 2796, OPUS.Main.OpusBuild.General)]
         public void Update2796()
         {
             if (!DM.ObjectExist(ObjectType.Table, "ImportFile", "ImportFile"))
@@ -85,7 +85,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2797, OpusAppVer.Opus71, 2797, OpusBuild.Main)]
+        [OpusDB(2797, OpusAppVer.Opus71, 2797, OPUS.Main.OpusBuild.General)]
         public void Update2797()
         {
             if (DM.ObjectExist(ObjectType.Column, "NoNAV0807", "User_ID"))
@@ -107,7 +107,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2798, OpusAppVer.Opus71, 2798, OpusBuild.Main)]
+        [OpusDB(2798, OpusAppVer.Opus71, 2798, OPUS.Main.OpusBuild.General)]
         public void Update2798()
         {
             DM.CreateSP("UpdateGuardian");
@@ -115,12 +115,12 @@ namespace OPUS.DataAccess
             DM.RefreshViews();
         }
 
-        [OpusDB(2799, OpusAppVer.Opus71, 2799, OpusBuild.Generic)]
+        [OpusDB(2799, OpusAppVer.Opus71, 2799, OPUS.Main.OpusBuild.General)]
         public void Update2799()
         {
         }
 
-        [OpusDB(2800, OpusAppVer.Opus71, 2800, OpusBuild.Generic)]
+        [OpusDB(2800, OpusAppVer.Opus71, 2800, OPUS.Main.OpusBuild.General)]
         public void Update2800()
         {
             // The second URL is added both to the service definition and to each registration, so
@@ -135,12 +135,12 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2801, OpusAppVer.Opus71, 2801, OpusBuild.Generic)]
+        [OpusDB(2801, OpusAppVer.Opus71, 2801, OPUS.Main.OpusBuild.General)]
         public void Update2801()
         {
         }
 
-        [OpusDB(2802, OpusAppVer.Opus71, 2802, OpusBuild.Generic)]
+        [OpusDB(2802, OpusAppVer.Opus71, 2802, OPUS.Main.OpusBuild.General)]
         public void Update2802()
         {
             if (DM.ObjectExist(ObjectType.Column, "RegExternalService", "Password"))
@@ -151,18 +151,18 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2803, OpusAppVer.Opus71, 2803, OpusBuild.Generic)]
+        [OpusDB(2803, OpusAppVer.Opus71, 2803, OPUS.Main.OpusBuild.General)]
         public void Update2803()
         {
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB(2804, OpusAppVer.Opus71, 2804, OpusBuild.Generic)]
+        [OpusDB(2804, OpusAppVer.Opus71, 2804, OPUS.Main.OpusBuild.General)]
         public void Update2804()
         {
         }
 
-        [OpusDB(2805, OpusAppVer.Opus71, 2805, OpusBuild.Generic)]
+        [OpusDB(2805, OpusAppVer.Opus71, 2805, OPUS.Main.OpusBuild.General)]
         public void Update2805()
         {
             var updater = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -186,7 +186,7 @@ namespace OPUS.DataAccess
             updater.AdjustAfterUpdateOfFkPriceList(priceGuidNoSymbol, 2023, priceListGuid);
         }
 
-        [OpusDB(2806, OpusAppVer.Opus71, 2806, OpusBuild.Main)]
+        [OpusDB(2806, OpusAppVer.Opus71, 2806, OPUS.Main.OpusBuild.General)]
         public void Update2806()
         {
             var modifier = new Main.ExternalServiceModifier
@@ -196,7 +196,7 @@ namespace OPUS.DataAccess
             modifier.AddExternalServicesPersonService();
         }
 
-        [OpusDB(2807, OpusAppVer.Opus71, 2807, OpusBuild.Generic)]
+        [OpusDB(2807, OpusAppVer.Opus71, 2807, OPUS.Main.OpusBuild.General)]
         public void Update2807()
         {
             // Export items with an amount of exactly zero are removed. Any non-zero amount,
@@ -204,24 +204,24 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("DELETE FROM EcoExportItem WHERE Amount = 0; ");
         }
 
-        [OpusDB(2808, OpusAppVer.Opus71, 2808, OpusBuild.Generic)]
+        [OpusDB(2808, OpusAppVer.Opus71, 2808, OPUS.Main.OpusBuild.General)]
         public void Update2808()
         {
         }
 
-        [OpusDB(2809, OpusAppVer.Opus71, 2809, OpusBuild.Generic)]
+        [OpusDB(2809, OpusAppVer.Opus71, 2809, OPUS.Main.OpusBuild.General)]
         public void Update2809()
         {
         }
 
-        [OpusDB(2810, OpusAppVer.Opus71, 2810, OpusBuild.Main)]
+        [OpusDB(2810, OpusAppVer.Opus71, 2810, OPUS.Main.OpusBuild.General)]
         public void Update2810()
         {
             // InsertPatientNo is rebuilt again here, in the same way as in Update2795.
             DM.CreateSP("InsertPatientNo");
         }
 
-        [OpusDB(2816, OpusAppVer.Opus71, 2816, OpusBuild.Main)]
+        [OpusDB(2816, OpusAppVer.Opus71, 2816, OPUS.Main.OpusBuild.General)]
         public void Update2816()
         {
             // The default URL changes for new registrations. The next line moves the existing
@@ -230,13 +230,13 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE RegExternalService SET URL = 'https://api.persontjenesten.privilix.no' WHERE ExternalService_GUID = '69F7F3ED-BCBF-4B0B-8AD6-CBA082596082'");
         }
 
-        [OpusDB(2817, OpusAppVer.Opus71, 2817, OpusBuild.Release)]
+        [OpusDB(2817, OpusAppVer.Opus71, 2817, OPUS.Main.OpusBuild.General)]
         public void Update2817()
         {
             MSSQLDM.ExecuteSQL("UPDATE Account SET ExternNo = 1930, AccountName = 'Swish' WHERE InternNo = 102;");
         }
 
-        [OpusDB(2818, OpusAppVer.Opus71, 2818, OpusBuild.Generic)]
+        [OpusDB(2818, OpusAppVer.Opus71, 2818, OPUS.Main.OpusBuild.General)]
         public void Update2818()
         {
             // The index is dropped before the column is altered, because SQL Server will not alter
@@ -263,13 +263,13 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE InvoicePaymentRecord SET Code = 2300 WHERE InvoicePaymentSection_ID IN (SELECT InvoicePaymentSectionID FROM InvoicePaymentSection IPS INNER JOIN InvoicePaymentFile IPF ON IPS.InvoicePaymentFile_ID = IPF.InvoicePaymentFileID WHERE IPF.System = 4);");
         }
 
-        [OpusDB(2824, OpusAppVer.Opus71, 2824, OpusBuild.Generic)]
+        [OpusDB(2824, OpusAppVer.Opus71, 2824, OPUS.Main.OpusBuild.General)]
         public void Update2824()
         {
 
         }
 
-        [OpusDB(2825, OpusAppVer.Opus71, 2825, OpusBuild.Main)]
+        [OpusDB(2825, OpusAppVer.Opus71, 2825, OPUS.Main.OpusBuild.General)]
         public void Update2825()
         {
             // This is the same service that Update2784 points to. Here the GUID is written in
@@ -277,14 +277,14 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE ExternalService SET ServiceName = 'Mobil bet', [Description] = 'Web service for nedlastning av OCR' WHERE ExternalServiceGUID = '68d66499-72e6-4b23-9fe6-15d9eccc61f8'");
         }
 
-        [OpusDB(2826, OpusAppVer.Opus71, 2826, OpusBuild.Generic)]
+        [OpusDB(2826, OpusAppVer.Opus71, 2826, OPUS.Main.OpusBuild.General)]
         public void Update2826()
         {
             var updater = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
             updater.SpecialFunctionUpdateZipcode();
         }
 
-        [OpusDB(2827, OpusAppVer.Opus71, 2827, OpusBuild.Main)]
+        [OpusDB(2827, OpusAppVer.Opus71, 2827, OPUS.Main.OpusBuild.General)]
         public void Update2827()
         {
             if (DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "StartProcessTime"))
@@ -303,12 +303,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("DELETE FROM ExternalService WHERE ExternalServiceGUID IN ('30C8E5E6-52D6-4B02-ABE0-C72230669072', 'EC9B6B4F-3129-4FE6-B97F-E6D099E62356')");
         }
 
-        [OpusDB(2828, OpusAppVer.Opus71, 2828, OpusBuild.Customized)]
+        [OpusDB(2828, OpusAppVer.Opus71, 2828, OPUS.Main.OpusBuild.General)]
         public void Update2828()
         {
         }
 
-        [OpusDB(2829, OpusAppVer.Opus71, 2829, OpusBuild.Customized)]
+        [OpusDB(2829, OpusAppVer.Opus71, 2829, OPUS.Main.OpusBuild.General)]
         public void Update2829()
         {
             var updater = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -317,7 +317,7 @@ namespace OPUS.DataAccess
             updater.SpecialFunctionUpdatePlannedCompleted(eSpecialFunctionUpdateOption.Modal);
         }
 
-        [OpusDB(2830, OpusAppVer.Opus71, 2830, OpusBuild.Customized)]
+        [OpusDB(2830, OpusAppVer.Opus71, 2830, OPUS.Main.OpusBuild.General)]
         public void Update2830()
         {
             // Both price lists get the same Rate2 for each price, so the two lists stay equal for
@@ -328,12 +328,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE Prices SET Rate2 = 14600 WHERE PriceList_GUID = 'EA0436A0-B0D1-4481-BDC0-F586FB72BD64' AND Price_GUID = '5EF1DA0F-D0D2-4437-876D-6904F3669C4E';");
         }
 
-        [OpusDB(2831, OpusAppVer.Opus71, 2831, OpusBuild.Generic)]
+        [OpusDB(2831, OpusAppVer.Opus71, 2831, OPUS.Main.OpusBuild.General)]
         public void Update2831()
         {
         }
 
-        [OpusDB(2832, OpusAppVer.Opus71, 2832, OpusBuild.Customized)]
+        [OpusDB(2832, OpusAppVer.Opus71, 2832, OPUS.Main.OpusBuild.General)]
         public void Update2832()
         {
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE [Setting] SET DefaultValue = '3' WHERE SettingID = 173;");
@@ -341,12 +341,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("DELETE FROM RegSetting WHERE Setting_ID = 173;");
         }
 
-        [OpusDB(2833, OpusAppVer.Opus71, 2833, OpusBuild.Customized)]
+        [OpusDB(2833, OpusAppVer.Opus71, 2833, OPUS.Main.OpusBuild.General)]
         public void Update2833()
         {
         }
 
-        [OpusDB(2835, OpusAppVer.Opus71, 2835, OpusBuild.Customized)]
+        [OpusDB(2835, OpusAppVer.Opus71, 2835, OPUS.Main.OpusBuild.General)]
         public void Update2835()
         {
             var updater = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -369,7 +369,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE Journal SET Kode = 24000 WHERE Kode = 24100 AND TakstID = '9' AND Dato >= '2023-06-30';");
         }
 
-        [OpusDB(2836, OpusAppVer.Opus71, 2836, OpusBuild.Customized)]
+        [OpusDB(2836, OpusAppVer.Opus71, 2836, OPUS.Main.OpusBuild.General)]
         public void Update2836()
         {
             // The delete runs before the price update, so anything that update writes for this
@@ -379,7 +379,7 @@ namespace OPUS.DataAccess
             updater.SpecialFunctionUpdatePrices(eSpecialFunctionUpdateOption.Modal);
         }
 
-        [OpusDB(2837, OpusAppVer.Opus71, 2837, OpusBuild.Generic)]
+        [OpusDB(2837, OpusAppVer.Opus71, 2837, OPUS.Main.OpusBuild.General)]
         public void Update2837()
         {
             // The PwdMigrated column marks that stored passwords are already encrypted. Returning
@@ -421,7 +421,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2838, OpusAppVer.Opus71, 2838, OpusBuild.Customized)]
+        [OpusDB(2838, OpusAppVer.Opus71, 2838, OPUS.Main.OpusBuild.General)]
         public void Update2838()
         {
             var updater = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -430,7 +430,7 @@ namespace OPUS.DataAccess
             updater.SpecialFunctionUpdatePlannedCompleted(eSpecialFunctionUpdateOption.Modal);
         }
 
-        [OpusDB(2839, OpusAppVer.Opus71, 2839, OpusBuild.Generic)]
+        [OpusDB(2839, OpusAppVer.Opus71, 2839, OPUS.Main.OpusBuild.General)]
         public void Update2839()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 421, true);
@@ -446,7 +446,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 431, true);
         }
 
-        [OpusDB(2840, OpusAppVer.Opus71, 2840, OpusBuild.Generic)]
+        [OpusDB(2840, OpusAppVer.Opus71, 2840, OPUS.Main.OpusBuild.General)]
         public void Update2840()
         {
             // This adds the marker even where Update2837 skipped encryption. From then on
@@ -457,7 +457,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2841, OpusAppVer.Opus71, 2841, OpusBuild.Generic)]
+        [OpusDB(2841, OpusAppVer.Opus71, 2841, OPUS.Main.OpusBuild.General)]
         public void Update2841()
         {
             if (!DM.ObjectExist(ObjectType.Table, "HL7Message", "HL7Message"))
@@ -485,7 +485,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 433, true);
         }
 
-        [OpusDB(2842, OpusAppVer.Opus71, 2842, OpusBuild.Main)]
+        [OpusDB(2842, OpusAppVer.Opus71, 2842, OPUS.Main.OpusBuild.General)]
         public void Update2842()
         {
             var modifier = new Main.ExternalServiceModifier
@@ -498,7 +498,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 220, true);
         }
 
-        [OpusDB(2843, OpusAppVer.Opus71, 2843, OpusBuild.Generic)]
+        [OpusDB(2843, OpusAppVer.Opus71, 2843, OPUS.Main.OpusBuild.General)]
         public void Update2843()
         {
             if (!DM.ObjectExist(ObjectType.Column, "XRaySettings", "ADLogin"))
@@ -507,27 +507,27 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2844, OpusAppVer.Opus71, 2844, OpusBuild.Customized)]
+        [OpusDB(2844, OpusAppVer.Opus71, 2844, OPUS.Main.OpusBuild.General)]
         public void Update2844()
         {
         }
 
-        [OpusDB(2845, OpusAppVer.Opus71, 2845, OpusBuild.Customized)]
+        [OpusDB(2845, OpusAppVer.Opus71, 2845, OPUS.Main.OpusBuild.General)]
         public void Update2845()
         {
         }
 
-        [OpusDB(2846, OpusAppVer.Opus71, 2846, OpusBuild.Customized)]
+        [OpusDB(2846, OpusAppVer.Opus71, 2846, OPUS.Main.OpusBuild.General)]
         public void Update2846()
         {
         }
 
-        [OpusDB(2847, OpusAppVer.Opus71, 2847, OpusBuild.Customized)]
+        [OpusDB(2847, OpusAppVer.Opus71, 2847, OPUS.Main.OpusBuild.General)]
         public void Update2847()
         {
         }
 
-        [OpusDB(2848, OpusAppVer.Opus71, 2848, OpusBuild.Generic)]
+        [OpusDB(2848, OpusAppVer.Opus71, 2848, OPUS.Main.OpusBuild.General)]
         public void Update2848()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 434, true);
@@ -545,22 +545,22 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent(sb.ToString());
         }
 
-        [OpusDB(2849, OpusAppVer.Opus71, 2849, OpusBuild.Customized)]
+        [OpusDB(2849, OpusAppVer.Opus71, 2849, OPUS.Main.OpusBuild.General)]
         public void Update2849()
         {
         }
 
-        [OpusDB(2850, OpusAppVer.Opus71, 2850, OpusBuild.Customized)]
+        [OpusDB(2850, OpusAppVer.Opus71, 2850, OPUS.Main.OpusBuild.General)]
         public void Update2850()
         {
         }
 
-        [OpusDB(2851, OpusAppVer.Opus71, 2851, OpusBuild.Customized)]
+        [OpusDB(2851, OpusAppVer.Opus71, 2851, OPUS.Main.OpusBuild.General)]
         public void Update2851()
         {
         }
 
-        [OpusDB(2852, OpusAppVer.Opus71, 2852, OpusBuild.Customized)]
+        [OpusDB(2852, OpusAppVer.Opus71, 2852, OPUS.Main.OpusBuild.General)]
         public void Update2852()
         {
             // Six specific price rows are removed first, by their own GUIDs, whatever list they
@@ -580,7 +580,7 @@ namespace OPUS.DataAccess
             updater.CreateNewPriceListWithSjukraTaxes("F54E905B-CF74-472B-8D06-51AB7509462D", "466B8C45-81FB-4438-BE23-94A7D5533724", "SÌ 1.9.23", statDate, "");
         }
 
-        [OpusDB(2853, OpusAppVer.Opus71, 2853, OpusBuild.Generic)]
+        [OpusDB(2853, OpusAppVer.Opus71, 2853, OPUS.Main.OpusBuild.General)]
         public void Update2853()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 436, true);
@@ -595,7 +595,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent(sb.ToString());
         }
 
-        [OpusDB(2854, OpusAppVer.Opus71, 2854, OpusBuild.Generic)]
+        [OpusDB(2854, OpusAppVer.Opus71, 2854, OPUS.Main.OpusBuild.General)]
         public void Update2854()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EmailSetting", "ProxyServer"))
@@ -608,12 +608,12 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2855, OpusAppVer.Opus71, 2855, OpusBuild.Generic)]
+        [OpusDB(2855, OpusAppVer.Opus71, 2855, OPUS.Main.OpusBuild.General)]
         public void Update2855()
         {
         }
 
-        [OpusDB(2856, OpusAppVer.Opus71, 2856, OpusBuild.Generic)]
+        [OpusDB(2856, OpusAppVer.Opus71, 2856, OPUS.Main.OpusBuild.General)]
         public void Update2856()
         {
             // Update2853 is run again here. Repeating it writes the same default value and gives
@@ -621,25 +621,25 @@ namespace OPUS.DataAccess
             Update2853();
         }
 
-        [OpusDB(2858, OpusAppVer.Opus71, 2858, OpusBuild.Generic)]
+        [OpusDB(2858, OpusAppVer.Opus71, 2858, OPUS.Main.OpusBuild.General)]
         public void Update2858()
         {
         }
 
-        [OpusDB(2859, OpusAppVer.Opus71, 2859, OpusBuild.Generic)]
+        [OpusDB(2859, OpusAppVer.Opus71, 2859, OPUS.Main.OpusBuild.General)]
         public void Update2859()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 435, true);
         }
 
-        [OpusDB(2860, OpusAppVer.Opus71, 2860, OpusBuild.Generic)]
+        [OpusDB(2860, OpusAppVer.Opus71, 2860, OPUS.Main.OpusBuild.General)]
         public void Update2860()
         {
             // This is the same repeat of Update2853 as in Update2856.
             Update2853();
         }
 
-        [OpusDB(2861, OpusAppVer.Opus71, 2861, OpusBuild.Generic)]
+        [OpusDB(2861, OpusAppVer.Opus71, 2861, OPUS.Main.OpusBuild.General)]
         public void Update2861()
         {
             // This repeats Update2854. Both of its columns are guarded by existence checks, so a
@@ -648,7 +648,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB(2867, OpusAppVer.Opus71, 2867, OpusBuild.Generic)]
+        [OpusDB(2867, OpusAppVer.Opus71, 2867, OPUS.Main.OpusBuild.General)]
         public void Update2867()
         {
             var updater = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -675,19 +675,19 @@ namespace OPUS.DataAccess
             updater.AdjustAfterUpdateOfFkPriceList(priceGuidNoSymbol, 2024, priceListGuid);
         }
 
-        [OpusDB(2868, OpusAppVer.Opus71, 2868, OpusBuild.Generic)]
+        [OpusDB(2868, OpusAppVer.Opus71, 2868, OPUS.Main.OpusBuild.General)]
         public void Update2868()
         {
         }
 
-        [OpusDB(2869, OpusAppVer.Opus71, 2869, OpusBuild.Generic)]
+        [OpusDB(2869, OpusAppVer.Opus71, 2869, OPUS.Main.OpusBuild.General)]
         public void Update2869()
         {
             // This runs Update2856, which in turn runs Update2853.
             Update2856();
         }
 
-        [OpusDB(2870, OpusAppVer.Opus71, 2870, OpusBuild.Generic)]
+        [OpusDB(2870, OpusAppVer.Opus71, 2870, OPUS.Main.OpusBuild.General)]
         public void Update2870()
         {
             DM.CreateSP("SelectTodayList");

@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
     /// the application version and the product edition. Most steps check for a column, table or
     /// index before creating or deleting it, so running such a step again does not fail.
     /// </summary>
-    class OpusUpdate
+    partial class OpusUpdate
     {
         #region Properties
 
@@ -21,7 +21,7 @@ namespace OPUS.DataAccess
 
         #endregion
 
-        [OpusDB((short)2871, OpusAppVer.Opus71, (short)2871, OpusBuild.Main)]
+        [OpusDB((short)2871, OpusAppVer.Opus71, (short)2871, OPUS.Main.OpusBuild.General)]
         public void Update2871()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)ePreDefSetting.X_RefNumber, true);
@@ -38,17 +38,17 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent(sb.ToString());
         }
 
-        [OpusDB((short)2872, OpusAppVer.Opus71, (short)2872, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2872, OpusAppVer.Opus71, (short)2872, OPUS.Main.OpusBuild.Denmark)]
         public void Update2872()
         {
         }
 
-        [OpusDB((short)2873, OpusAppVer.Opus71, (short)2873, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2873, OpusAppVer.Opus71, (short)2873, OPUS.Main.OpusBuild.Denmark)]
         public void Update2873()
         {
         }
 
-        [OpusDB((short)2874, OpusAppVer.Opus71, (short)2874, OpusBuild.Akureyri)]
+        [OpusDB((short)2874, OpusAppVer.Opus71, (short)2874, OPUS.Main.OpusBuild.Iceland)]
         public void Update2874()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MainActor", "HasTestNumber65"))
@@ -72,25 +72,25 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2875, OpusAppVer.Opus71, (short)2875, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2875, OpusAppVer.Opus71, (short)2875, OPUS.Main.OpusBuild.Denmark)]
         public void Update2875()
         {
 
         }
 
-        [OpusDB((short)2876, OpusAppVer.Opus71, (short)2876, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2876, OpusAppVer.Opus71, (short)2876, OPUS.Main.OpusBuild.Denmark)]
         public void Update2876()
         {
 
         }
 
-        [OpusDB((short)2877, OpusAppVer.Opus71, (short)2877, OpusBuild.Main)]
+        [OpusDB((short)2877, OpusAppVer.Opus71, (short)2877, OPUS.Main.OpusBuild.General)]
         public void Update2877()
         {
 
         }
 
-        [OpusDB((short)2878, OpusAppVer.Opus71, (short)2878, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2878, OpusAppVer.Opus71, (short)2878, OPUS.Main.OpusBuild.Denmark)]
         public void Update2878()
         {
             // Prices rows are deleted first because they point at the price list row. The GUID
@@ -108,7 +108,7 @@ namespace OPUS.DataAccess
             supply.CreateNewPriceListWithSjukraTaxes("F54E905B-CF74-472B-8D06-51AB7509462D", "C910A8BA-C48B-4FD2-BA42-10A5BDFF3015", "SÌ 1.1.24", newPriceListDate, "0A59C942-843D-4337-A40F-0F3872B49738");
         }
 
-        [OpusDB((short)2884, OpusAppVer.Opus71, (short)2884, OpusBuild.Main)]
+        [OpusDB((short)2884, OpusAppVer.Opus71, (short)2884, OPUS.Main.OpusBuild.General)]
         public void Update2884()
         {
 
@@ -120,7 +120,7 @@ namespace OPUS.DataAccess
         /// set. Type 11 texts are rewritten first, and the second, unfiltered update then catches
         /// only what is left. Swapping the two would turn type 11 into [URL] as well.
         /// </summary>
-        [OpusDB((short)2885, OpusAppVer.Opus71, (short)2885, OpusBuild.Main)]
+        [OpusDB((short)2885, OpusAppVer.Opus71, (short)2885, OPUS.Main.OpusBuild.General)]
         public void Update2885()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SMSText", "Url2"))
@@ -135,13 +135,13 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE SMSText SET Text = Replace(Text, '[URL TIL NPS]', '[URL]') WHERE Text LIKE '%\\[URL TIL NPS]%' ESCAPE '\\'");
         }
 
-        [OpusDB((short)2886, OpusAppVer.Opus71, (short)2886, OpusBuild.Main)]
+        [OpusDB((short)2886, OpusAppVer.Opus71, (short)2886, OPUS.Main.OpusBuild.General)]
         public void Update2886()
         {
 
         }
 
-        [OpusDB((short)2887, OpusAppVer.Opus71, (short)2887, OpusBuild.Main)]
+        [OpusDB((short)2887, OpusAppVer.Opus71, (short)2887, OPUS.Main.OpusBuild.General)]
         public void Update2887()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)ePreDefPermissionEntity.TblBeautyAesthetic, true);
@@ -149,25 +149,25 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)ePreDefPermissionEntity.TblMedicalCheckup, true);
         }
 
-        [OpusDB((short)2893, OpusAppVer.Opus71, (short)2893, OpusBuild.Main)]
+        [OpusDB((short)2893, OpusAppVer.Opus71, (short)2893, OPUS.Main.OpusBuild.General)]
         public void Update2893()
         {
             
         }
 
-        [OpusDB((short)2894, OpusAppVer.Opus71, (short)2894, OpusBuild.Main)]
+        [OpusDB((short)2894, OpusAppVer.Opus71, (short)2894, OPUS.Main.OpusBuild.General)]
         public void Update2894()
         {
             
         }
 
-        [OpusDB((short)2895, OpusAppVer.Opus71, (short)2895, OpusBuild.Main)]
+        [OpusDB((short)2895, OpusAppVer.Opus71, (short)2895, OPUS.Main.OpusBuild.General)]
         public void Update2895()
         {
             DM.CreateSP("DeleteRecordTextView");
         }
 
-        [OpusDB((short)2896, OpusAppVer.Opus71, (short)2896, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2896, OpusAppVer.Opus71, (short)2896, OPUS.Main.OpusBuild.Denmark)]
         public void Update2896()
         {
             if (!DM.ObjectExist(ObjectType.Table, "IsClaimApplication", "IsClaimApplication"))
@@ -186,14 +186,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB((short)2897, OpusAppVer.Opus71, (short)2897, OpusBuild.Akureyri)]
+        [OpusDB((short)2897, OpusAppVer.Opus71, (short)2897, OPUS.Main.OpusBuild.Iceland)]
         public void Update2897()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
             supply.SpecialFunctionUpdateBookingCategory("4C0481AE-3E68-47B5-A079-27702E3F1148");
         }
 
-        [OpusDB((short)2898, OpusAppVer.Opus71, (short)2898, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2898, OpusAppVer.Opus71, (short)2898, OPUS.Main.OpusBuild.Denmark)]
         public void Update2898()
         {
             if (!DM.ObjectExist(ObjectType.Column, "IsClaimApplication", "ReplySjukraID"))
@@ -207,7 +207,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB((short)2899, OpusAppVer.Opus71, (short)2899, OpusBuild.Akureyri)]
+        [OpusDB((short)2899, OpusAppVer.Opus71, (short)2899, OPUS.Main.OpusBuild.Iceland)]
         public void Update2899()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "FullSyncNow"))
@@ -216,7 +216,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB((short)2900, OpusAppVer.Opus71, (short)2900, OpusBuild.Akureyri)]
+        [OpusDB((short)2900, OpusAppVer.Opus71, (short)2900, OPUS.Main.OpusBuild.Iceland)]
         public void Update2900()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AllAges"))
@@ -239,7 +239,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB((short)2901, OpusAppVer.Opus71, (short)2901, OpusBuild.Main)]
+        [OpusDB((short)2901, OpusAppVer.Opus71, (short)2901, OPUS.Main.OpusBuild.General)]
         public void Update2901()
         {
             System.Text.StringBuilder sb = new System.Text.StringBuilder();
@@ -262,7 +262,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent(sb.ToString());
         }
 
-        [OpusDB((short)2902, OpusAppVer.Opus71, (short)2902, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2902, OpusAppVer.Opus71, (short)2902, OPUS.Main.OpusBuild.Denmark)]
         public void Update2902()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -272,7 +272,7 @@ namespace OPUS.DataAccess
             supply.CreateNewPriceListWithSjukraTaxes("0A59C942-843D-4337-A40F-0F3872B49738", "38C121D3-4E2B-4920-AE5A-3EE256D187D5", "SÌ 1.7.24", newPriceListDate, "B5664CCC-754E-4F8B-9D94-45AB804C0394");
         }
 
-        [OpusDB((short)2903, OpusAppVer.Opus71, (short)2903, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2903, OpusAppVer.Opus71, (short)2903, OPUS.Main.OpusBuild.Denmark)]
         public void Update2903()
         {
             // The service's default URL and the registered URL are set to the same value together.
@@ -280,12 +280,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE RegExternalService SET URL = 'https://ws.sjukra.is/tlk/tlk.svc/basic' WHERE ExternalService_GUID = '6FC0AE7F-FB5A-4114-B416-DEE93A1152D5';");
         }
 
-        [OpusDB((short)2904, OpusAppVer.Opus71, (short)2904, OpusBuild.Main)]
+        [OpusDB((short)2904, OpusAppVer.Opus71, (short)2904, OPUS.Main.OpusBuild.General)]
         public void Update2904()
         {
         }
 
-        [OpusDB((short)2905, OpusAppVer.Opus71, (short)2905, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2905, OpusAppVer.Opus71, (short)2905, OPUS.Main.OpusBuild.Denmark)]
         public void Update2905()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -305,7 +305,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB((short)2907, OpusAppVer.Opus71, (short)2907, OpusBuild.Main)]
+        [OpusDB((short)2907, OpusAppVer.Opus71, (short)2907, OPUS.Main.OpusBuild.General)]
         public void Update2907()
         {
             // Permission rows go first because they reference the entity row being removed.
@@ -314,13 +314,13 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB((short)2908, OpusAppVer.Opus71, (short)2908, OpusBuild.Main)]
+        [OpusDB((short)2908, OpusAppVer.Opus71, (short)2908, OPUS.Main.OpusBuild.General)]
         public void Update2908()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)ePreDefPermissionEntity.TblSignatureDevice, true);
         }
 
-        [OpusDB((short)2909, OpusAppVer.Opus71, (short)2909, OpusBuild.Main)]
+        [OpusDB((short)2909, OpusAppVer.Opus71, (short)2909, OPUS.Main.OpusBuild.General)]
         public void Update2909()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)ePreDefPermissionEntity.TblPaymentCardVirtual, true);
@@ -328,7 +328,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2911, OpusAppVer.Opus71, (short)2911, OpusBuild.Main)]
+        [OpusDB((short)2911, OpusAppVer.Opus71, (short)2911, OPUS.Main.OpusBuild.General)]
         public void Update2911()
         {
 
@@ -356,7 +356,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB((short)2912, OpusAppVer.Opus71, (short)2912, OpusBuild.Main)]
+        [OpusDB((short)2912, OpusAppVer.Opus71, (short)2912, OPUS.Main.OpusBuild.General)]
         public void Update2912()
         {
 
@@ -365,26 +365,26 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB((short)2913, OpusAppVer.Opus71, (short)2913, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2913, OpusAppVer.Opus71, (short)2913, OPUS.Main.OpusBuild.Denmark)]
         public void Update2913()
         {
 
         }
 
-            [OpusDB((short)2914, OpusAppVer.Opus71, (short)2914, OpusBuild.Main)]
+            [OpusDB((short)2914, OpusAppVer.Opus71, (short)2914, OPUS.Main.OpusBuild.General)]
         public void Update2914()
         {
 
         }
 
-        [OpusDB((short)2915, OpusAppVer.Opus71, (short)2915, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2915, OpusAppVer.Opus71, (short)2915, OPUS.Main.OpusBuild.Denmark)]
         public void Update2915()
         {
             // Reapplies the Update2903 address change under this step's own number.
             Update2903();
         }
 
-        [OpusDB((short)2916, OpusAppVer.Opus71, (short)2916, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2916, OpusAppVer.Opus71, (short)2916, OPUS.Main.OpusBuild.Denmark)]
         public void Update2916()
         {
 
@@ -405,13 +405,13 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2917, OpusAppVer.Opus71, (short)2917, OpusBuild.Main)]
+        [OpusDB((short)2917, OpusAppVer.Opus71, (short)2917, OPUS.Main.OpusBuild.General)]
         public void Update2917()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB((short)2918, OpusAppVer.Opus71, (short)2918, OpusBuild.Main)]
+        [OpusDB((short)2918, OpusAppVer.Opus71, (short)2918, OPUS.Main.OpusBuild.General)]
         public void Update2918()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CustomerActor", "EHFReference"))
@@ -445,14 +445,14 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2919, OpusAppVer.Opus71, (short)2919, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2919, OpusAppVer.Opus71, (short)2919, OPUS.Main.OpusBuild.Denmark)]
         public void Update2919()
         {
             // Reapplies Update2905. Its price-list checks skip whatever already exists.
             Update2905();
         }
 
-        [OpusDB((short)2920, OpusAppVer.Opus71, (short)2920, OpusBuild.Sudirkrokur)]
+        [OpusDB((short)2920, OpusAppVer.Opus71, (short)2920, OPUS.Main.OpusBuild.Iceland)]
         public void Update2920()
         {
 
@@ -466,20 +466,20 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectCustomer");
         }
 
-        [OpusDB((short)2921, OpusAppVer.Opus71, (short)2921, OpusBuild.Main)]
+        [OpusDB((short)2921, OpusAppVer.Opus71, (short)2921, OPUS.Main.OpusBuild.General)]
         public void Update2921()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
             DM.CreateSP("SelectGhostBookingDynamicWithinDates");
         }
         
-        [OpusDB((short)2922, OpusAppVer.Opus71, (short)2922, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2922, OpusAppVer.Opus71, (short)2922, OPUS.Main.OpusBuild.Denmark)]
         public void Update2922()
         {
 
         }
 
-        [OpusDB((short)2923, OpusAppVer.Opus71, (short)2923, OpusBuild.Main)]
+        [OpusDB((short)2923, OpusAppVer.Opus71, (short)2923, OPUS.Main.OpusBuild.General)]
         public void Update2923()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PayTerminalPhysical", "APIKey"))
@@ -491,19 +491,19 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePayTerminalPhysical");
         }
 
-        [OpusDB((short)2924, OpusAppVer.Opus71, (short)2924, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2924, OpusAppVer.Opus71, (short)2924, OPUS.Main.OpusBuild.Denmark)]
         public void Update2924()
         {
 
         }
 
-        [OpusDB((short)2925, OpusAppVer.Opus71, (short)2925, OpusBuild.Main)]
+        [OpusDB((short)2925, OpusAppVer.Opus71, (short)2925, OPUS.Main.OpusBuild.General)]
         public void Update2925()
         {
 
         }
 
-        [OpusDB((short)2926, OpusAppVer.Opus71, (short)2926, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2926, OpusAppVer.Opus71, (short)2926, OPUS.Main.OpusBuild.Denmark)]
         public void Update2926()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -513,7 +513,7 @@ namespace OPUS.DataAccess
             supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.CreateIfNeeded);
         }
 
-        [OpusDB((short)2927, OpusAppVer.Opus71, (short)2927, OpusBuild.Main)]
+        [OpusDB((short)2927, OpusAppVer.Opus71, (short)2927, OPUS.Main.OpusBuild.General)]
         public void Update2927()
         {
             if (DM.ObjectExist(ObjectType.Column, "PayTerminalPhysical", "APIKey"))
@@ -527,13 +527,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePayTerminalLogical");
         }
 
-        [OpusDB((short)2928, OpusAppVer.Opus71, (short)2928, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2928, OpusAppVer.Opus71, (short)2928, OPUS.Main.OpusBuild.Denmark)]
         public void Update2928()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)ePreDefPermissionEntity.TblFirmLinkView, true);
         }
 
-        [OpusDB((short)2929, OpusAppVer.Opus71, (short)2929, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2929, OpusAppVer.Opus71, (short)2929, OPUS.Main.OpusBuild.Denmark)]
         public void Update2929()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -542,20 +542,20 @@ namespace OPUS.DataAccess
             supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.CreateIfNeeded);
         }
 
-        [OpusDB((short)2930, OpusAppVer.Opus71, (short)2930, OpusBuild.Akureyri)]
+        [OpusDB((short)2930, OpusAppVer.Opus71, (short)2930, OPUS.Main.OpusBuild.Iceland)]
         public void Update2930()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)ePreDefSetting.X_NumberToDisplay, true);
         }
 
-        [OpusDB((short)2933, OpusAppVer.Opus71, (short)2933, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2933, OpusAppVer.Opus71, (short)2933, OPUS.Main.OpusBuild.Denmark)]
         public void Update2933()
         {
             // Reapplies Update2928 under this step's own number.
             Update2928();
         }
 
-        [OpusDB((short)2934, OpusAppVer.Opus71, (short)2934, OpusBuild.Akureyri)]
+        [OpusDB((short)2934, OpusAppVer.Opus71, (short)2934, OPUS.Main.OpusBuild.Iceland)]
         public void Update2934()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Certificate", "AuthorizationURL"))
@@ -583,7 +583,7 @@ END";
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)ePreDefPermissionEntity.TblExternalServiceModality, true);
         }
 
-        [OpusDB((short)2935, OpusAppVer.Opus71, (short)2935, OpusBuild.Main)]
+        [OpusDB((short)2935, OpusAppVer.Opus71, (short)2935, OPUS.Main.OpusBuild.General)]
         public void Update2935()
         {
             ExternalServiceModifier modifier = new ExternalServiceModifier();
@@ -593,13 +593,13 @@ END";
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)ePreDefPermissionEntity.TblExternalServiceEntityType, true);
         }
 
-        [OpusDB((short)2936, OpusAppVer.Opus71, (short)2936, OpusBuild.Main)]
+        [OpusDB((short)2936, OpusAppVer.Opus71, (short)2936, OPUS.Main.OpusBuild.General)]
         public void Update2936()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], (int)eTreatmentCode.Appliance_C3D, true);
         }
 
-        [OpusDB((short)2937, OpusAppVer.Opus71, (short)2937, OpusBuild.Akureyri)]
+        [OpusDB((short)2937, OpusAppVer.Opus71, (short)2937, OPUS.Main.OpusBuild.Iceland)]
         public void Update2937()
         {
             if (!DM.ObjectExist(ObjectType.Table, "PRIVILIXServiceError", "PRIVILIXServiceError"))
@@ -608,7 +608,7 @@ END";
             }
         }
 
-        [OpusDB((short)2938, OpusAppVer.Opus71, (short)2938, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2938, OpusAppVer.Opus71, (short)2938, OPUS.Main.OpusBuild.Denmark)]
         public void Update2938()
         {
             // Rows are named by GUID, so a rerun finds none of them and deletes nothing.
@@ -632,7 +632,7 @@ END";
             MSSQLDM.ExecuteSQLWithDBEvent(sql);
         }
 
-        [OpusDB((short)2939, OpusAppVer.Opus71, (short)2939, OpusBuild.Main)]
+        [OpusDB((short)2939, OpusAppVer.Opus71, (short)2939, OPUS.Main.OpusBuild.General)]
         public void Update2939()
         {
             if (!DM.ObjectExist(ObjectType.Column, "RegExternalService", "MerchantID"))
@@ -641,14 +641,14 @@ END";
             }
         }
 
-        [OpusDB((short)2940, OpusAppVer.Opus71, (short)2940, OpusBuild.SkanderBorg)]
+        [OpusDB((short)2940, OpusAppVer.Opus71, (short)2940, OPUS.Main.OpusBuild.Denmark)]
         public void Update2940()
         {
             // Reapplies Update2929, which clears and recreates the same rates.
             Update2929();
         }
 
-        [OpusDB((short)2941, OpusAppVer.Opus71, (short)2941, OpusBuild.Main)]
+        [OpusDB((short)2941, OpusAppVer.Opus71, (short)2941, OPUS.Main.OpusBuild.General)]
         public void Update2941()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MainActor", "AddressProtection"))
@@ -667,7 +667,7 @@ END";
             DM.CreateSP("SelectGhostBookingDynamicWithinDates");
         }
 
-        [OpusDB((short)2942, OpusAppVer.Opus71, (short)2942, OpusBuild.Sudirkrokur)]
+        [OpusDB((short)2942, OpusAppVer.Opus71, (short)2942, OPUS.Main.OpusBuild.Iceland)]
         public void Update2942()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -683,13 +683,13 @@ END";
             supply.AdjustAfterUpdateOfFkPriceList(oldGuidList, 2025, newGuidPriceList);
         }
 
-        [OpusDB((short)2943, OpusAppVer.Opus71, (short)2943, OpusBuild.Main)]
+        [OpusDB((short)2943, OpusAppVer.Opus71, (short)2943, OPUS.Main.OpusBuild.General)]
         public void Update2943()
         {
             DM.UpdateField("CAT", "ResearchNumber");
         }
 
-        [OpusDB((short)2944, OpusAppVer.Opus71, (short)2944, OpusBuild.Sudirkrokur)]
+        [OpusDB((short)2944, OpusAppVer.Opus71, (short)2944, OPUS.Main.OpusBuild.Iceland)]
         public void Update2944()
         {
             string sql = "UPDATE ExternalService SET DisplayFields = 33284 WHERE ExternalServiceGUID = 'E1F2897D-78A7-4B93-852D-34E79EBCF344'";
@@ -697,14 +697,14 @@ END";
 
         }
 
-        [OpusDB((short)2945, OpusAppVer.Opus71, (short)2945, OpusBuild.Akureyri)]
+        [OpusDB((short)2945, OpusAppVer.Opus71, (short)2945, OPUS.Main.OpusBuild.Iceland)]
         public void Update2945()
         {
             // Reapplies Update2930 under this step's own number.
             Update2930();
         }
 
-        [OpusDB((short)2946, OpusAppVer.Opus71, (short)2946, OpusBuild.Main)]
+        [OpusDB((short)2946, OpusAppVer.Opus71, (short)2946, OPUS.Main.OpusBuild.General)]
         public void Update2946()
         {
             // The index is removed before RefTB changes and rebuilt at the end. Each side has an

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
 {
     internal partial class OpusUpdate
     {
-        [OpusDB((short)3023, OpusAppVer.Opus71, (short)3023, OpusBuild.kBuildDK)]
+        [OpusDB((short)3023, OpusAppVer.Opus71, (short)3023, OPUS.Main.OpusBuild.Denmark)]
         public void Update3023()
         {
             var supply = new Supply(MSSQLDM.LoginInfo.DBCulture)
@@ -30,7 +30,7 @@ namespace OPUS.DataAccess
             supply.AdjustAfterUpdateOfFkPriceList(pricelist_guids, fee, treatment_guid);
         }
 
-        [OpusDB((short)3031, OpusAppVer.Opus71, (short)3031, OpusBuild.kBuildDK)]
+        [OpusDB((short)3031, OpusAppVer.Opus71, (short)3031, OPUS.Main.OpusBuild.Denmark)]
         public void Update3031()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kWeb_MaxNstAppointmentDuration, true);
@@ -40,12 +40,12 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kRemovable_EndDay, true);
         }
 
-        [OpusDB((short)3033, OpusAppVer.Opus71, (short)3033, OpusBuild.kBuildAll)]
+        [OpusDB((short)3033, OpusAppVer.Opus71, (short)3033, OPUS.Main.OpusBuild.General)]
         public void Update3033()
         {
         }
 
-        [OpusDB((short)3034, OpusAppVer.Opus71, (short)3034, OpusBuild.kBuildEE)]
+        [OpusDB((short)3034, OpusAppVer.Opus71, (short)3034, OPUS.Main.OpusBuild.General)]
         public void Update3034()
         {
 
@@ -60,7 +60,7 @@ UPDATE Insurance
         }
 
 
-        [OpusDB((short)3038, OpusAppVer.Opus71, (short)3038, OpusBuild.kBuildIS)]
+        [OpusDB((short)3038, OpusAppVer.Opus71, (short)3038, OPUS.Main.OpusBuild.Iceland)]
         public void Update3038()
         {
             // The IF NOT EXISTS guard makes this insert repeatable. The price row must exist
@@ -95,7 +95,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             }
         }
 
-        [OpusDB((short)3044, OpusAppVer.Opus71, (short)3044, OpusBuild.kBuildEE)]
+        [OpusDB((short)3044, OpusAppVer.Opus71, (short)3044, OPUS.Main.OpusBuild.General)]
         public void Update3044()
         {
             if (!DM.ObjectExist(ObjectType.Column, "TKassen", "HenvisningsDato"))
@@ -104,17 +104,17 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             }
         }
 
-        [OpusDB((short)3045, OpusAppVer.Opus71, (short)3045, OpusBuild.kBuildIS)]
+        [OpusDB((short)3045, OpusAppVer.Opus71, (short)3045, OPUS.Main.OpusBuild.Iceland)]
         public void Update3045()
         {
         }
 
-        [OpusDB((short)3046, OpusAppVer.Opus71, (short)3046, OpusBuild.kBuildIS)]
+        [OpusDB((short)3046, OpusAppVer.Opus71, (short)3046, OPUS.Main.OpusBuild.Iceland)]
         public void Update3046()
         {
         }
 
-        [OpusDB((short)3049, OpusAppVer.Opus71, (short)3049, OpusBuild.kBuildEE)]
+        [OpusDB((short)3049, OpusAppVer.Opus71, (short)3049, OPUS.Main.OpusBuild.General)]
         public void Update3049()
         {
             if (!DM.ObjectExist(ObjectType.Column, "NoPatientActor", "ParentalResponsibilityType"))
@@ -127,38 +127,38 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("UpdatePatientNo");
         }
 
-        [OpusDB((short)3050, OpusAppVer.Opus71, (short)3050, OpusBuild.kBuildAll)]
+        [OpusDB((short)3050, OpusAppVer.Opus71, (short)3050, OPUS.Main.OpusBuild.General)]
         public void Update3050()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_FollowUpProtocol, true);
         }
 
 
-        [OpusDB((short)3053, OpusAppVer.Opus71, (short)3053, OpusBuild.kBuildEE)]
+        [OpusDB((short)3053, OpusAppVer.Opus71, (short)3053, OPUS.Main.OpusBuild.General)]
         public void Update3053()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_ParentalResponsibilityType, true);
         }
 
-        [OpusDB((short)3054, OpusAppVer.Opus71, (short)3054, OpusBuild.kBuildAll)]
+        [OpusDB((short)3054, OpusAppVer.Opus71, (short)3054, OPUS.Main.OpusBuild.General)]
         public void Update3054()
         {
             //Leave this build Empty. Will be added if additional update is needed.
         }
 
-        [OpusDB((short)3055, OpusAppVer.Opus71, (short)3055, OpusBuild.kBuildAll)]
+        [OpusDB((short)3055, OpusAppVer.Opus71, (short)3055, OPUS.Main.OpusBuild.General)]
         public void Update3055()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_IsBookable, true);
         }
 
-        [OpusDB((short)3056, OpusAppVer.Opus71, (short)3056, OpusBuild.kBuildEE)]
+        [OpusDB((short)3056, OpusAppVer.Opus71, (short)3056, OPUS.Main.OpusBuild.General)]
         public void Update3056()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_WorkInformation, true);
         }
 
-        [OpusDB((short)3058, OpusAppVer.Opus71, (short)3058, OpusBuild.kBuildAll)]
+        [OpusDB((short)3058, OpusAppVer.Opus71, (short)3058, OPUS.Main.OpusBuild.General)]
         public void Update3058()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SMSSettings", "MultipleAppointmentReminder"))
@@ -167,7 +167,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             }
         }
 
-        [OpusDB((short)3059, OpusAppVer.Opus71, (short)3059, OpusBuild.kBuildAll)]
+        [OpusDB((short)3059, OpusAppVer.Opus71, (short)3059, OPUS.Main.OpusBuild.General)]
         public void Update3059()
         {
             // Unlike the other columns here, an existing PaymentRejectDate is not left alone but
@@ -205,13 +205,13 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
         }
 
 
-        [OpusDB((short)3060, OpusAppVer.Opus71, (short)3060, OpusBuild.kBuildIS)]
+        [OpusDB((short)3060, OpusAppVer.Opus71, (short)3060, OPUS.Main.OpusBuild.Iceland)]
         public void Update3060()
         {
             //Leave this Empty. Will be added if additional update is needed.
         }
 
-        [OpusDB((short)3061, OpusAppVer.Opus71, (short)3061, OpusBuild.kBuildAll)]
+        [OpusDB((short)3061, OpusAppVer.Opus71, (short)3061, OPUS.Main.OpusBuild.General)]
         public void Update3061()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PatientActor", "RegMerged"))
@@ -224,7 +224,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("UpdatePatient");
         }
 
-        [OpusDB((short)3062, OpusAppVer.Opus71, (short)3062, OpusBuild.kBuildAll)]
+        [OpusDB((short)3062, OpusAppVer.Opus71, (short)3062, OPUS.Main.OpusBuild.General)]
         public void Update3062()
         {
             if (!DM.ObjectExist(ObjectType.Column, "User", "Email"))
@@ -235,44 +235,44 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("SelectUserList");
         }
 
-        [OpusDB((short)3063, OpusAppVer.Opus71, (short)3063, OpusBuild.kBuildAll)]
+        [OpusDB((short)3063, OpusAppVer.Opus71, (short)3063, OPUS.Main.OpusBuild.General)]
         public void Update3063()
         {
             // DO NOT DELETE
         }
 
-        [OpusDB((short)3064, OpusAppVer.Opus71, (short)3064, OpusBuild.kBuildAll)]
+        [OpusDB((short)3064, OpusAppVer.Opus71, (short)3064, OPUS.Main.OpusBuild.General)]
         public void Update3064()
         {
             if (!DM.ObjectExist(ObjectType.Table, "ReadinessSync", "ReadinessSync"))
                 DM.CreateTable("ReadinessSync");
         }
 
-        [OpusDB((short)3065, OpusAppVer.Opus71, (short)3065, OpusBuild.kBuildAll)]
+        [OpusDB((short)3065, OpusAppVer.Opus71, (short)3065, OPUS.Main.OpusBuild.General)]
         public void Update3065()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Health", "Merged"))
                 DM.CreateField("Health", "Merged");
         }
 
-        [OpusDB((short)3067, OpusAppVer.Opus71, (short)3067, OpusBuild.kBuildAll)]
+        [OpusDB((short)3067, OpusAppVer.Opus71, (short)3067, OPUS.Main.OpusBuild.General)]
         public void Update3067()
         {
             DM.CreateView("PatientNormalized");
         }
 
-        [OpusDB((short)3068, OpusAppVer.Opus71, (short)3068, OpusBuild.kBuildIS)]
+        [OpusDB((short)3068, OpusAppVer.Opus71, (short)3068, OPUS.Main.OpusBuild.Iceland)]
         public void Update3068()
         {
             // DO NOT DELETE
         }
 
-        [OpusDB((short)3069, OpusAppVer.Opus71, (short)3069, OpusBuild.kBuildAll)]
+        [OpusDB((short)3069, OpusAppVer.Opus71, (short)3069, OPUS.Main.OpusBuild.General)]
         public void Update3069()
         {
         }
 
-        [OpusDB((short)3070, OpusAppVer.Opus71, (short)3070, OpusBuild.kBuildIS)]
+        [OpusDB((short)3070, OpusAppVer.Opus71, (short)3070, OPUS.Main.OpusBuild.Iceland)]
         public void Update3070()
         {
             // This is the same insert as in Update3038. The existence check makes it a no-op when
@@ -309,7 +309,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             }
         }
 
-        [OpusDB((short)3076, OpusAppVer.Opus71, (short)3076, OpusBuild.kBuildDK)]
+        [OpusDB((short)3076, OpusAppVer.Opus71, (short)3076, OPUS.Main.OpusBuild.Denmark)]
         public void Update3076()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "TreatmentPerformed"))
@@ -325,14 +325,14 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
                 DM.UpdateField("SeFKPatientActor", "FKCommentary");
         }
 
-        [OpusDB((short)3077, OpusAppVer.Opus71, (short)3077, OpusBuild.kBuildAll)]
+        [OpusDB((short)3077, OpusAppVer.Opus71, (short)3077, OPUS.Main.OpusBuild.General)]
         public void Update3077()
         {
             if (!DM.ObjectExist(ObjectType.Table, "InvoicePaymentLog", "InvoicePaymentLog"))
                 DM.CreateTable("InvoicePaymentLog");
         }
 
-        [OpusDB((short)3078, OpusAppVer.Opus71, (short)3078, OpusBuild.kBuildAll)]
+        [OpusDB((short)3078, OpusAppVer.Opus71, (short)3078, OPUS.Main.OpusBuild.General)]
         public void Update3078()
         {
             if (!DM.ObjectExist(ObjectType.Table, "AdultGuardianship", "AdultGuardianship"))
@@ -344,7 +344,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("DeleteAdultGuardianship");
         }
 
-        [OpusDB((short)3079, OpusAppVer.Opus71, (short)3079, OpusBuild.kBuildAll)]
+        [OpusDB((short)3079, OpusAppVer.Opus71, (short)3079, OPUS.Main.OpusBuild.General)]
         public void Update3079()
         {
             if (!DM.ObjectExist(ObjectType.Table, "PatientMerge", "PatientMerge"))
@@ -353,7 +353,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
                 DM.CreateTable("PatientMergeRow");
         }
 
-        [OpusDB((short)3080, OpusAppVer.Opus71, (short)3080, OpusBuild.kBuildAll)]
+        [OpusDB((short)3080, OpusAppVer.Opus71, (short)3080, OPUS.Main.OpusBuild.General)]
         public void Update3080()
         {
             // Alters the Merged column that Update3065 creates. The check skips databases where it
@@ -362,12 +362,12 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
                 DM.UpdateField("Health", "Merged");
         }
 
-        [OpusDB((short)3081, OpusAppVer.Opus71, (short)3081, OpusBuild.kBuildAll)]
+        [OpusDB((short)3081, OpusAppVer.Opus71, (short)3081, OPUS.Main.OpusBuild.General)]
         public void Update3081()
         {
         }
 
-        [OpusDB((short)3082, OpusAppVer.Opus71, (short)3082, OpusBuild.kBuildEE)]
+        [OpusDB((short)3082, OpusAppVer.Opus71, (short)3082, OPUS.Main.OpusBuild.General)]
         public void Update3082()
         {
             if (!DM.ObjectExist(ObjectType.Column, "NoPatientActor", "ReservedFromDataExport"))
@@ -379,7 +379,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("UpdatePatientNo");
         }
 
-        [OpusDB((short)3083, OpusAppVer.Opus71, (short)3083, OpusBuild.kBuildAll)]
+        [OpusDB((short)3083, OpusAppVer.Opus71, (short)3083, OPUS.Main.OpusBuild.General)]
         public void Update3083()
         {
             if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "NationalRegistryId"))
@@ -389,7 +389,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("UpdateBusiness");
         }
 
-        [OpusDB((short)3084, OpusAppVer.Opus71, (short)3084, OpusBuild.kBuildAll)]
+        [OpusDB((short)3084, OpusAppVer.Opus71, (short)3084, OPUS.Main.OpusBuild.General)]
         public void Update3084()
         {
             if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "DefaultTreatmentLocation"))
@@ -399,7 +399,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("UpdateBusiness");
         }
 
-        [OpusDB((short)3085, OpusAppVer.Opus71, (short)3085, OpusBuild.kBuildAll)]
+        [OpusDB((short)3085, OpusAppVer.Opus71, (short)3085, OPUS.Main.OpusBuild.General)]
         public void Update3085()
         {
             DM.CreateSP("SelectEmployeeByID");
@@ -408,26 +408,26 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("InsertEmployee");
         }
 
-        [OpusDB((short)3086, OpusAppVer.Opus71, (short)3086, OpusBuild.kBuildAll)]
+        [OpusDB((short)3086, OpusAppVer.Opus71, (short)3086, OPUS.Main.OpusBuild.General)]
         public void Update3086()
         {
             DM.CreateView("PatientNormalized");
         }
 
-        [OpusDB((short)3087, OpusAppVer.Opus71, (short)3087, OpusBuild.kBuildAll)]
+        [OpusDB((short)3087, OpusAppVer.Opus71, (short)3087, OPUS.Main.OpusBuild.General)]
         public void Update3087()
         {
             DM.CreateSP("InsertEmployee");
         }
 
-        [OpusDB((short)3088, OpusAppVer.Opus71, (short)3088, OpusBuild.kBuildEE)]
+        [OpusDB((short)3088, OpusAppVer.Opus71, (short)3088, OPUS.Main.OpusBuild.General)]
         public void Update3088()
         {
             if (!DM.ObjectExist(ObjectType.Table, "NoPatientEeaDocument", "NoPatientEeaDocument"))
                 DM.CreateTable("NoPatientEeaDocument");
         }
 
-        [OpusDB((short)3089, OpusAppVer.Opus71, (short)3089, OpusBuild.kBuildAll)]
+        [OpusDB((short)3089, OpusAppVer.Opus71, (short)3089, OPUS.Main.OpusBuild.General)]
         public void Update3089()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Certificate", "UploadedDate"))
@@ -443,7 +443,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
         /// two areas on one setting with the same Area then lose the one with the higher
         /// AnnouncementAreaID. A second run finds one row per group and changes nothing.
         /// </summary>
-        [OpusDB((short)3090, OpusAppVer.Opus71, (short)3090, OpusBuild.kBuildAll)]
+        [OpusDB((short)3090, OpusAppVer.Opus71, (short)3090, OPUS.Main.OpusBuild.General)]
         public void Update3090()
         {
             // Keep one AnnouncementSetting per (Company, Employee). Repoint areas to one
@@ -480,7 +480,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
                 DM.CreateIndex("AnnouncementSetting", "IX_AnnouncementSetting_Company_Employee");
         }
 
-        [OpusDB(3091, OpusAppVer.Opus71, 3091, OpusBuild.kBuildAll)]
+        [OpusDB(3091, OpusAppVer.Opus71, 3091, OPUS.Main.OpusBuild.General)]
         public void Update3091()
         {
             if (!DM.ObjectExist(ObjectType.Table, "InsuranceProvider", "InsuranceProvider"))
@@ -512,27 +512,27 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             }
         }
 
-        [OpusDB(3092, OpusAppVer.Opus71, 3092, OpusBuild.kBuildAll)]
+        [OpusDB(3092, OpusAppVer.Opus71, 3092, OPUS.Main.OpusBuild.General)]
         public void Update3092()
         {
             DM.UpdateField("Insurance", "Description");
         }
 
-        [OpusDB(3093, OpusAppVer.Opus71, 3093, OpusBuild.kBuildEE)]
+        [OpusDB(3093, OpusAppVer.Opus71, 3093, OPUS.Main.OpusBuild.General)]
         public void Update3093()
         {
             var modifier = new OPUS.DataAccess.Main.ExternalServiceModifier() { LoginInfo = MSSQLDM.LoginInfo };
             modifier.AddExternalServicesHpr();
         }
 
-        [OpusDB(3094, OpusAppVer.Opus71, 3094, OpusBuild.kBuildAll)]
+        [OpusDB(3094, OpusAppVer.Opus71, 3094, OPUS.Main.OpusBuild.General)]
         public void Update3094()
         {
             if (!DM.ObjectExist(ObjectType.Index, "BookingObject", "IX_BookingObject_RespEmployeeID_Start"))
                 DM.CreateIndex("BookingObject", "IX_BookingObject_RespEmployeeID_Start");
         }
 
-        [OpusDB(3095, OpusAppVer.Opus71, 3095, OpusBuild.kBuildAll)]
+        [OpusDB(3095, OpusAppVer.Opus71, 3095, OPUS.Main.OpusBuild.General)]
         public void Update3095()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Announcement", "ParentalResponsibilityType"))
@@ -541,7 +541,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             }
         }
 
-        [OpusDB(3096, OpusAppVer.Opus71, 3096, OpusBuild.kBuildAll)]
+        [OpusDB(3096, OpusAppVer.Opus71, 3096, OPUS.Main.OpusBuild.General)]
         public void Update3096()
         {
             var guardianEmailFields = new List<string>() { "Email", "Guardian1Email", "Guardian2Email" };
@@ -561,7 +561,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("UpdateGuardian");
         }
 
-        [OpusDB(3097, OpusAppVer.Opus71, 3097, OpusBuild.kBuildEE)]
+        [OpusDB(3097, OpusAppVer.Opus71, 3097, OPUS.Main.OpusBuild.General)]
         public void Update3097()
         {
             // Fills ParentRole and sets ParentalResponsibility to 1 only for patients whose
@@ -591,7 +591,7 @@ WHERE p.ParentalResponsibilityType = 1
             );
         }
 
-        [OpusDB(3098, OpusAppVer.Opus71, 3098, OpusBuild.kBuildAll)]
+        [OpusDB(3098, OpusAppVer.Opus71, 3098, OPUS.Main.OpusBuild.General)]
         public void Update3098()
         {
             var guardianSmsFields = new List<string>() { "Guardian1SMS", "Guardian2SMS" };
@@ -607,7 +607,7 @@ WHERE p.ParentalResponsibilityType = 1
 
         // Switch Maskinporten from the test environment to production:
         // only the persisted endpoint URLs change here.
-        [OpusDB(3099, OpusAppVer.Opus71, 3099, OpusBuild.kBuildEE)]
+        [OpusDB(3099, OpusAppVer.Opus71, 3099, OPUS.Main.OpusBuild.General)]
         public void Update3099()
         {
             // Each URL is replaced only while it still holds the test value, so a URL changed by
@@ -625,7 +625,7 @@ UPDATE RegExternalService SET URL2 = 'https://maskinporten.no/token'
 WHERE ExternalService_GUID = '84F71B0C-6ADA-446D-A4DA-81323865537D' AND URL2 = 'https://test.maskinporten.no/token';");
         }
 
-        [OpusDB(3100, OpusAppVer.Opus71, 3100, OpusBuild.kBuildDK)]
+        [OpusDB(3100, OpusAppVer.Opus71, 3100, OPUS.Main.OpusBuild.Denmark)]
         public void Update3100()
         {
             var supply = new Supply(MSSQLDM.LoginInfo.DBCulture)
@@ -646,7 +646,7 @@ WHERE ExternalService_GUID = '84F71B0C-6ADA-446D-A4DA-81323865537D' AND URL2 = '
             supply.AdjustAfterUpdateOfFkPriceList(pricelist_guids, fee, treatment_guid);
         }
 
-        [OpusDB(3101, OpusAppVer.Opus71, 3101, OpusBuild.kBuildDK)]
+        [OpusDB(3101, OpusAppVer.Opus71, 3101, OPUS.Main.OpusBuild.Denmark)]
         public void Update3101()
         {
             // kRemovable_EndWeek was already updated in Update3031. This applies it again for the
@@ -664,7 +664,7 @@ WHERE ExternalService_GUID = '84F71B0C-6ADA-446D-A4DA-81323865537D' AND URL2 = '
             set { _objDM = value; }
         }
 
-        [OpusDB(226, OpusAppVer.Opus51, 226, OpusBuild.kBuildAll)]
+        [OpusDB(226, OpusAppVer.Opus51, 226, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_226()
         {
             DM.CreateField("FKassen", "LAF");
@@ -684,21 +684,21 @@ WHERE ExternalService_GUID = '84F71B0C-6ADA-446D-A4DA-81323865537D' AND URL2 = '
             DM.DeleteField("FKassen", "AbDatum");
         }
 
-        [OpusDB(227, OpusAppVer.Opus51, 227, OpusBuild.kBuildAll)]
+        [OpusDB(227, OpusAppVer.Opus51, 227, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_227()
         {
             // Redefines Fornavn as nvarchar with length 50.
             DM.UpdateField("Pasient", "Fornavn", FieldType.opNvarchar, 50);
         }
 
-        [OpusDB(228, OpusAppVer.Opus51, 228, OpusBuild.kBuildAll)]
+        [OpusDB(228, OpusAppVer.Opus51, 228, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_228()
         {
             DM.CreateTable("DKDiagnostic");
             DM.CreateTable("DKToothInfo");
         }
 
-        [OpusDB(229, OpusAppVer.Opus51, 229, OpusBuild.kBuildAll)]
+        [OpusDB(229, OpusAppVer.Opus51, 229, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_229()
         {
             DM.CreateField("Company", "SFNo");

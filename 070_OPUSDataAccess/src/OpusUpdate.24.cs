@@ -14,38 +14,38 @@ namespace OPUS.DataAccess
         /// </summary>
         public delegate void OpusUpdateProgressInformationEventHandler(object sender, ProgressEventArgs info);
 
-        [OpusDB(230, OpusAppVer.Opus51, 230, OpusBuild.nil)]
+        [OpusDB(230, OpusAppVer.Opus51, 230, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_230()
         {
             DM.CreateField("Pasient", "WaitingListNote");
         }
 
-        [OpusDB(231, OpusAppVer.Opus51, 231, OpusBuild.nil)]
+        [OpusDB(231, OpusAppVer.Opus51, 231, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_231()
         {
             DM.CreateTable("AccountingSystem");
         }
 
-        [OpusDB(232, OpusAppVer.Opus51, 232, OpusBuild.nil)]
+        [OpusDB(232, OpusAppVer.Opus51, 232, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_232()
         {
             DM.CreateTable("CTakt");
             DM.CreateTable("CTaktPasient");
         }
      
-        [OpusDB(233, OpusAppVer.Opus51, 233, OpusBuild.nil)]
+        [OpusDB(233, OpusAppVer.Opus51, 233, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_233()
         {
             DM.CreateField("Pasient", "HandleInsurance");
         }
 
-        [OpusDB(234, OpusAppVer.Opus51, 234, OpusBuild.nil)]
+        [OpusDB(234, OpusAppVer.Opus51, 234, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_234()
         {
             DM.CreateTable("GlobalSettings");
         }
 
-        [OpusDB(235, OpusAppVer.Opus51, 235, OpusBuild.nil)]
+        [OpusDB(235, OpusAppVer.Opus51, 235, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_235()
         {
             DM.DeleteIndex("Ctakt", "IX_CTakt_CaseID");
@@ -53,12 +53,12 @@ namespace OPUS.DataAccess
             DM.CreateIndex("Ctakt", "IX_CTakt_CaseID");
         }
 
-        [OpusDB(236, OpusAppVer.Opus51, 236, OpusBuild.nil)]
+        [OpusDB(236, OpusAppVer.Opus51, 236, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_236()
         {
         }
 
-        [OpusDB(237, OpusAppVer.Opus51, 237, OpusBuild.nil)]
+        [OpusDB(237, OpusAppVer.Opus51, 237, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_237()
         {
             // Twelve columns each, TVRNo0 to TVRNo11 and then Jaw0 to Jaw11.
@@ -71,45 +71,45 @@ namespace OPUS.DataAccess
             DM.CreateField("Journal", "Jaw");
         }
 
-        [OpusDB(238, OpusAppVer.Opus51, 238, OpusBuild.nil)]
+        [OpusDB(238, OpusAppVer.Opus51, 238, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_238()
         {
             DM.CreateTable("WaitingList");
         }
 
-        [OpusDB(239, OpusAppVer.Opus51, 239, OpusBuild.nil)]
+        [OpusDB(239, OpusAppVer.Opus51, 239, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_239()
         {
             DM.CreateField("TimeAvtale", "VarsletIkkeMott");
         }
 
-        [OpusDB(240, OpusAppVer.Opus51, 240, OpusBuild.nil)]
+        [OpusDB(240, OpusAppVer.Opus51, 240, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_240()
         {
             DM.CreateTable("DocumentTexts");
         }
 
-        [OpusDB(241, OpusAppVer.Opus51, 241, OpusBuild.nil)]
+        [OpusDB(241, OpusAppVer.Opus51, 241, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_241()
         {
             // Names the same table and column as step 239.
             DM.CreateField("TimeAvtale", "VarsletIkkeMott");
         }
 
-        [OpusDB(242, OpusAppVer.Opus51, 242, OpusBuild.nil)]
+        [OpusDB(242, OpusAppVer.Opus51, 242, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_242()
         {
             DM.CreateField("Company", "PaymReceiver");
         }
 
-        [OpusDB(243, OpusAppVer.Opus51, 243, OpusBuild.nil)]
+        [OpusDB(243, OpusAppVer.Opus51, 243, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_243()
         {
             DM.CreateField("rptFiKela", "XRayOrdDate1");
             DM.CreateField("rptFiKela", "XRayOrdDate2");
         }
 
-        [OpusDB(244, OpusAppVer.Opus51, 244, OpusBuild.nil)]
+        [OpusDB(244, OpusAppVer.Opus51, 244, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_244()
         {
             // Only rows holding Divergent 3 are rewritten, so once this has run, a repeat finds no
@@ -118,47 +118,47 @@ namespace OPUS.DataAccess
             DM.CreateField("Journal", "AdditionalCharge");
         }
 
-        [OpusDB(245, OpusAppVer.Opus51, 245, OpusBuild.nil)]
+        [OpusDB(245, OpusAppVer.Opus51, 245, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_245()
         {
         }
 
-        [OpusDB(246, OpusAppVer.Opus51, 246, OpusBuild.nil)]
+        [OpusDB(246, OpusAppVer.Opus51, 246, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_246()
         {
         }
 
-        [OpusDB(247, OpusAppVer.Opus51, 247, OpusBuild.nil)]
+        [OpusDB(247, OpusAppVer.Opus51, 247, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_247()
         {
             DM.CreateTable("rptFDoctorCert");
         }
 
-        [OpusDB(248, OpusAppVer.Opus51, 248, OpusBuild.nil)]
+        [OpusDB(248, OpusAppVer.Opus51, 248, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_248()
         {
             DM.CreateField("Trygdetakster", "Hon");
         }
 
-        [OpusDB(249, OpusAppVer.Opus51, 249, OpusBuild.nil)]
+        [OpusDB(249, OpusAppVer.Opus51, 249, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_249()
         {
             DM.CreateTable("TRefSkjema");
         }
 
-        [OpusDB(250, OpusAppVer.Opus51, 250, OpusBuild.nil)]
+        [OpusDB(250, OpusAppVer.Opus51, 250, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_250()
         {
         }
 
-        [OpusDB(251, OpusAppVer.Opus51, 251, OpusBuild.nil)]
+        [OpusDB(251, OpusAppVer.Opus51, 251, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_251()
         {
             // TRefSkjema is created in step 249, so this step depends on it.
             DM.CreateField("TRefSkjema", "TKNr");
         }
 
-        [OpusDB(252, OpusAppVer.Opus51, 252, OpusBuild.nil)]
+        [OpusDB(252, OpusAppVer.Opus51, 252, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_252()
         {
             DM.UpdateField("Pasient", "TlfPrivat", FieldType.opNvarchar, 20);
@@ -176,7 +176,7 @@ namespace OPUS.DataAccess
             DM.CreateField("Company", "AdmFee");
         }
 
-        [OpusDB(253, OpusAppVer.Opus51, 253, OpusBuild.nil)]
+        [OpusDB(253, OpusAppVer.Opus51, 253, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_253()
         {
             DM.CreateField("Company", "tAdmFee");
@@ -185,7 +185,7 @@ namespace OPUS.DataAccess
             DM.DeleteField("Company", "tAdmFee");
         }
 
-        [OpusDB(254, OpusAppVer.Opus51, 254, OpusBuild.nil)]
+        [OpusDB(254, OpusAppVer.Opus51, 254, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_254()
         {
             DM.CreateField("Trygdetakster", "HonLav");
@@ -195,29 +195,29 @@ namespace OPUS.DataAccess
             DM.CreateField("Journal", "TakstIDRef");
         }
 
-        [OpusDB(255, OpusAppVer.Opus51, 255, OpusBuild.nil)]
+        [OpusDB(255, OpusAppVer.Opus51, 255, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_255()
         {
             DM.CreateField("Helse", "H48");
         }
 
-        [OpusDB(256, OpusAppVer.Opus51, 256, OpusBuild.nil)]
+        [OpusDB(256, OpusAppVer.Opus51, 256, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_256()
         {
             DM.CreateField("Helse", "Slettet");
         }
 
-        [OpusDB(257, OpusAppVer.Opus51, 257, OpusBuild.nil)]
+        [OpusDB(257, OpusAppVer.Opus51, 257, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_257()
         {
         }
 
-        [OpusDB(258, OpusAppVer.Opus51, 258, OpusBuild.nil)]
+        [OpusDB(258, OpusAppVer.Opus51, 258, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_258()
         {
         }
 
-        [OpusDB(259, OpusAppVer.Opus51, 259, OpusBuild.nil)]
+        [OpusDB(259, OpusAppVer.Opus51, 259, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_259()
         {
             DM.CreateField("TRefSkjema", "Diagnose");
@@ -235,7 +235,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(260, OpusAppVer.Opus51, 260, OpusBuild.nil)]
+        [OpusDB(260, OpusAppVer.Opus51, 260, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_260()
         {
             // Varighet0 to Varighet18, 19 columns; 18 is also the top of the range used in step
@@ -246,41 +246,41 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(261, OpusAppVer.Opus51, 261, OpusBuild.nil)]
+        [OpusDB(261, OpusAppVer.Opus51, 261, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_261()
         {
             DM.CreateField("SePrerequest", "Apikal");
         }
 
-        [OpusDB(262, OpusAppVer.Opus51, 262, OpusBuild.nil)]
+        [OpusDB(262, OpusAppVer.Opus51, 262, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_262()
         {
             DM.CreateTable("TKassen");
         }
 
-        [OpusDB(263, OpusAppVer.Opus51, 263, OpusBuild.nil)]
+        [OpusDB(263, OpusAppVer.Opus51, 263, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_263()
         {
         }
 
-        [OpusDB(264, OpusAppVer.Opus51, 264, OpusBuild.nil)]
+        [OpusDB(264, OpusAppVer.Opus51, 264, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_264()
         {
         }
 
-        [OpusDB(265, OpusAppVer.Opus51, 265, OpusBuild.nil)]
+        [OpusDB(265, OpusAppVer.Opus51, 265, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_265()
         {
             DM.CreateField("Journal", "FkHon1");
             DM.CreateTable("NOTakster");
         }
 
-        [OpusDB(266, OpusAppVer.Opus51, 266, OpusBuild.nil)]
+        [OpusDB(266, OpusAppVer.Opus51, 266, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_266()
         {
         }
 
-        [OpusDB(267, OpusAppVer.Opus51, 267, OpusBuild.nil)]
+        [OpusDB(267, OpusAppVer.Opus51, 267, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_267()
         {
             DM.CreateField("kjoBehAvtale", "Tilsagn");
@@ -291,7 +291,7 @@ namespace OPUS.DataAccess
             DM.CreateField("kjoBehAvtale", "TilleggBel");
         }
 
-        [OpusDB(268, OpusAppVer.Opus51, 268, OpusBuild.nil)]
+        [OpusDB(268, OpusAppVer.Opus51, 268, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_268()
         {
             DM.CreateTable("SMS");
@@ -299,7 +299,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("SMSSettings");
         }
 
-        [OpusDB(269, OpusAppVer.Opus51, 269, OpusBuild.nil)]
+        [OpusDB(269, OpusAppVer.Opus51, 269, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_269()
         {
             // NOTakster is created in step 265.
@@ -307,20 +307,20 @@ namespace OPUS.DataAccess
             DM.CreateField("NOTakster", "OffHon2Egen");
         }
 
-        [OpusDB(270, OpusAppVer.Opus51, 270, OpusBuild.nil)]
+        [OpusDB(270, OpusAppVer.Opus51, 270, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_270()
         {
             DM.CreateField("NOTakster", "OffHonTime");
             DM.CreateField("NOTakster", "OffHon2Time");
         }
 
-        [OpusDB(271, OpusAppVer.Opus51, 271, OpusBuild.nil)]
+        [OpusDB(271, OpusAppVer.Opus51, 271, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_271()
         {
             DM.CreateTable("SMSReply");
         }
 
-        [OpusDB(272, OpusAppVer.Opus51, 272, OpusBuild.nil)]
+        [OpusDB(272, OpusAppVer.Opus51, 272, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_272()
         {
             for (int i = 0; i < 19; i++)
@@ -331,51 +331,51 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(273, OpusAppVer.Opus51, 273, OpusBuild.nil)]
+        [OpusDB(273, OpusAppVer.Opus51, 273, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_273()
         {
             // SMSSettings is created in step 268.
             DM.CreateField("SMSSettings", "ProcessResult");
         }
 
-        [OpusDB(274, OpusAppVer.Opus51, 274, OpusBuild.nil)]
+        [OpusDB(274, OpusAppVer.Opus51, 274, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_274()
         {
         }
 
-        [OpusDB(275, OpusAppVer.Opus51, 275, OpusBuild.nil)]
+        [OpusDB(275, OpusAppVer.Opus51, 275, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_275()
         {
             DM.CreateField("Journal", "OrgKode");
         }
 
-        [OpusDB(276, OpusAppVer.Opus51, 276, OpusBuild.nil)]
+        [OpusDB(276, OpusAppVer.Opus51, 276, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_276()
         {
             DM.CreateField("Worker", "ServicePermission");
             DM.CreateField("rptFiKela", "Signature_ID");
         }
 
-        [OpusDB(277, OpusAppVer.Opus51, 277, OpusBuild.nil)]
+        [OpusDB(277, OpusAppVer.Opus51, 277, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_277()
         {
             DM.CreateField("Worker", "AppDuration");
         }
 
-        [OpusDB(278, OpusAppVer.Opus51, 278, OpusBuild.nil)]
+        [OpusDB(278, OpusAppVer.Opus51, 278, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_278()
         {
             DM.CreateField("Journal", "FkHonTime");
         }
 
-        [OpusDB(279, OpusAppVer.Opus51, 279, OpusBuild.nil)]
+        [OpusDB(279, OpusAppVer.Opus51, 279, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_279()
         {
             DM.CreateField("Company", "FaktRegnSjekk");
             DM.CreateField("Company", "DKIkkemottHon");
         }
 
-        [OpusDB(280, OpusAppVer.Opus51, 280, OpusBuild.nil)]
+        [OpusDB(280, OpusAppVer.Opus51, 280, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_280()
         {
             // SQL Server rejects this ALTER COLUMN with a truncation error if any stored Fordeling
@@ -383,24 +383,24 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("ALTER TABLE Journal ALTER COLUMN Fordeling NVARCHAR(2)");
         }
 
-        [OpusDB(281, OpusAppVer.Opus51, 281, OpusBuild.nil)]
+        [OpusDB(281, OpusAppVer.Opus51, 281, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_281()
         {
             DM.CreateField("kjoBehAvtale", "StonadTidligere");
         }
 
-        [OpusDB(282, OpusAppVer.Opus51, 282, OpusBuild.nil)]
+        [OpusDB(282, OpusAppVer.Opus51, 282, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_282()
         {
         }
 
-        [OpusDB(283, OpusAppVer.Opus51, 283, OpusBuild.nil)]
+        [OpusDB(283, OpusAppVer.Opus51, 283, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_283()
         {
             DM.CreateField("Company", "CATTermID");
         }
 
-        [OpusDB(284, OpusAppVer.Opus51, 284, OpusBuild.nil)]
+        [OpusDB(284, OpusAppVer.Opus51, 284, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_284()
         {
             DM.CreateTable("Announcement");
@@ -412,12 +412,12 @@ namespace OPUS.DataAccess
             DM.CreateTable("CustomerHistory");
         }
 
-        [OpusDB(285, OpusAppVer.Opus51, 285, OpusBuild.nil)]
+        [OpusDB(285, OpusAppVer.Opus51, 285, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_285()
         {
         }
 
-        [OpusDB(286, OpusAppVer.Opus51, 286, OpusBuild.nil)]
+        [OpusDB(286, OpusAppVer.Opus51, 286, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_286()
         {
             DM.CreateField("Journal", "TSID");
@@ -427,7 +427,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("TSoknad");
         }
 
-        [OpusDB(287, OpusAppVer.Opus51, 287, OpusBuild.nil)]
+        [OpusDB(287, OpusAppVer.Opus51, 287, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_287()
         {
             // The WHERE clause matches only the older text with Type 460. Rows already rewritten
@@ -435,7 +435,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("Update rptTekster set TypeTekst = 'Påminnelse - recall' where TypeTekst = 'Påminelse - recall' AND Type = 460");
         }
 
-        [OpusDB(288, OpusAppVer.Opus51, 288, OpusBuild.nil)]
+        [OpusDB(288, OpusAppVer.Opus51, 288, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_288()
         {
             DM.CreateTable("lnkLoginComp");
@@ -443,7 +443,7 @@ namespace OPUS.DataAccess
             DM.CreateField("Pasient", "VIP");
         }
 
-        [OpusDB(289, OpusAppVer.Opus51, 289, OpusBuild.nil)]
+        [OpusDB(289, OpusAppVer.Opus51, 289, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_289()
         {
             DM.CreateField("Pasient", "LastCariesRisk");
@@ -452,13 +452,13 @@ namespace OPUS.DataAccess
             DM.CreateField("Pasient", "LastGeneralRisk");
         }
 
-        [OpusDB(290, OpusAppVer.Opus51, 290, OpusBuild.nil)]
+        [OpusDB(290, OpusAppVer.Opus51, 290, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_290()
         {
             DM.CreateField("NOTakster", "Fordeling");
         }
 
-        [OpusDB(291, OpusAppVer.Opus51, 291, OpusBuild.nil)]
+        [OpusDB(291, OpusAppVer.Opus51, 291, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_291()
         {
             for (int i = 0; i < 20; i++)
@@ -482,7 +482,7 @@ namespace OPUS.DataAccess
             DM.CreateField("kjoKlinisk", "PasientVane7");
         }
 
-        [OpusDB(292, OpusAppVer.Opus51, 292, OpusBuild.nil)]
+        [OpusDB(292, OpusAppVer.Opus51, 292, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_292()
         {
             DM.CreateField("SMSSettings", "GWProcessTime");
@@ -492,7 +492,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("SMSService");
         }
 
-        [OpusDB(293, OpusAppVer.Opus51, 293, OpusBuild.nil)]
+        [OpusDB(293, OpusAppVer.Opus51, 293, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_293()
         {
             DM.CreateField("Utskrifter", "PrescrSpecial");
@@ -502,14 +502,14 @@ namespace OPUS.DataAccess
             DM.CreateField("Utskrifter", "PrescrQuantityText");
         }
 
-        [OpusDB(294, OpusAppVer.Opus51, 294, OpusBuild.nil)]
+        [OpusDB(294, OpusAppVer.Opus51, 294, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_294()
         {
             // AccountingSystem is created in step 231.
             DM.CreateField("AccountingSystem", "CompanyName");
         }
 
-        [OpusDB(295, OpusAppVer.Opus51, 295, OpusBuild.nil)]
+        [OpusDB(295, OpusAppVer.Opus51, 295, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_295()
         {
             // SMSService is created in step 292.
@@ -518,24 +518,24 @@ namespace OPUS.DataAccess
             DM.CreateField("SMSSettings", "DontCountWeekdays");
         }
 
-        [OpusDB(296, OpusAppVer.Opus51, 296, OpusBuild.nil)]
+        [OpusDB(296, OpusAppVer.Opus51, 296, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_296()
         {
             DM.CreateField("kjoBilder", "Filnavn");
         }
 
-        [OpusDB(297, OpusAppVer.Opus51, 297, OpusBuild.nil)]
+        [OpusDB(297, OpusAppVer.Opus51, 297, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_297()
         {
         }
 
-        [OpusDB(298, OpusAppVer.Opus51, 298, OpusBuild.nil)]
+        [OpusDB(298, OpusAppVer.Opus51, 298, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_298()
         {
             DM.CreateTable("lnkInvoicePaymentRecordJrRestored");
         }
 
-        [OpusDB(299, OpusAppVer.Opus51, 299, OpusBuild.nil)]
+        [OpusDB(299, OpusAppVer.Opus51, 299, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_299()
         {
             DM.CreateTable("EcoExport");
@@ -545,7 +545,7 @@ namespace OPUS.DataAccess
             DM.CreateIndex("Journal", "IX_Journal_EcoExport_ID");
         }
 
-        [OpusDB(300, OpusAppVer.Opus51, 300, OpusBuild.nil)]
+        [OpusDB(300, OpusAppVer.Opus51, 300, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_300()
         {
             DM.CreateTable("DkSI_Invoice");
@@ -556,13 +556,13 @@ namespace OPUS.DataAccess
             DM.CreateField("Pasient", "EdifactLocationId");
         }
 
-        [OpusDB(301, OpusAppVer.Opus51, 301, OpusBuild.nil)]
+        [OpusDB(301, OpusAppVer.Opus51, 301, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_301()
         {
             DM.CreateField("Worker", "UserFlag");
         }
 
-        [OpusDB(302, OpusAppVer.Opus51, 302, OpusBuild.nil)]
+        [OpusDB(302, OpusAppVer.Opus51, 302, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_302()
         {
             DM.CreateField("Company", "EdifactReceipt");
@@ -570,20 +570,20 @@ namespace OPUS.DataAccess
             DM.CreateTable("EdifactReceivedMessage");
         }
 
-        [OpusDB(303, OpusAppVer.Opus51, 303, OpusBuild.nil)]
+        [OpusDB(303, OpusAppVer.Opus51, 303, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_303()
         {
             // EdifactReceivedMessage is created in step 302.
             DM.CreateField("EdifactReceivedMessage", "ReceiptType");
         }
 
-        [OpusDB(304, OpusAppVer.Opus51, 304, OpusBuild.nil)]
+        [OpusDB(304, OpusAppVer.Opus51, 304, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_304()
         {
             DM.CreateField("Journal", "FaktKvittRecallIntervall");
         }
 
-        [OpusDB(305, OpusAppVer.Opus51, 305, OpusBuild.nil)]
+        [OpusDB(305, OpusAppVer.Opus51, 305, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_305()
         {
             DM.CreateField("AccountingSystem", "FinancialYearFrom");
@@ -592,23 +592,23 @@ namespace OPUS.DataAccess
             DM.CreateField("SExport", "FinancialYearTo");
         }
 
-        [OpusDB(306, OpusAppVer.Opus51, 306, OpusBuild.nil)]
+        [OpusDB(306, OpusAppVer.Opus51, 306, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_306()
         {
             DM.UpdateField("TimeAvtale", "SMS", FieldType.opInt);
         }
 
-        [OpusDB(307, OpusAppVer.Opus51, 307, OpusBuild.nil)]
+        [OpusDB(307, OpusAppVer.Opus51, 307, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_307()
         {
         }
 
-        [OpusDB(308, OpusAppVer.Opus51, 308, OpusBuild.nil)]
+        [OpusDB(308, OpusAppVer.Opus51, 308, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_308()
         {
         }
 
-        [OpusDB(310, OpusAppVer.Opus51, 310, OpusBuild.nil)]
+        [OpusDB(310, OpusAppVer.Opus51, 310, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_310()
         {
             DM.CreateTable("EcoExportItem");
@@ -618,25 +618,25 @@ namespace OPUS.DataAccess
             DM.CreateField("Account", "AccountType");
         }
 
-        [OpusDB(311, OpusAppVer.Opus51, 311, OpusBuild.nil)]
+        [OpusDB(311, OpusAppVer.Opus51, 311, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_311()
         {
         }
 
-        [OpusDB(312, OpusAppVer.Opus51, 312, OpusBuild.nil)]
+        [OpusDB(312, OpusAppVer.Opus51, 312, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_312()
         {
             // TSoknad is created in step 286; this step and steps 313 and 315 depend on it.
             DM.CreateField("TSoknad", "SkjemaType");
         }
 
-        [OpusDB(313, OpusAppVer.Opus51, 313, OpusBuild.nil)]
+        [OpusDB(313, OpusAppVer.Opus51, 313, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_313()
         {
             DM.CreateField("TSoknad", "YSkadeVedleggMerknader");
         }
 
-        [OpusDB(314, OpusAppVer.Opus51, 314, OpusBuild.nil)]
+        [OpusDB(314, OpusAppVer.Opus51, 314, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_314()
         {
             // RegDate is added only when it is not already there; no other step in this file
@@ -647,46 +647,46 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(315, OpusAppVer.Opus51, 315, OpusBuild.nil)]
+        [OpusDB(315, OpusAppVer.Opus51, 315, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_315()
         {
             DM.CreateField("TSoknad", "PasHarHjemmesykepleie");
             DM.CreateField("TSoknad", "PasSamtykkeVedtakSendes");
         }
 
-        [OpusDB(316, OpusAppVer.Opus51, 316, OpusBuild.nil)]
+        [OpusDB(316, OpusAppVer.Opus51, 316, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_316()
         {
             DM.CreateField("lnkKlinikPasient", "UGrp2");
             DM.CreateField("lnkKlinikPasient", "UGrp3");
         }
 
-        [OpusDB(317, OpusAppVer.Opus51, 317, OpusBuild.nil)]
+        [OpusDB(317, OpusAppVer.Opus51, 317, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_317()
         {
             // Announcement is created in step 284.
             DM.CreateField("Announcement", "SearchCriteria3");
         }
 
-        [OpusDB(319, OpusAppVer.Opus51, 319, OpusBuild.nil)]
+        [OpusDB(319, OpusAppVer.Opus51, 319, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_319()
         {
             DM.RunConvert("Convert5000");
         }
 
-        [OpusDB(320, OpusAppVer.Opus51, 320, OpusBuild.nil)]
+        [OpusDB(320, OpusAppVer.Opus51, 320, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_320()
         {
             DM.CreateField("Worker", "PrescriptionDKID");
         }
 
-        [OpusDB(321, OpusAppVer.Opus51, 321, OpusBuild.nil)]
+        [OpusDB(321, OpusAppVer.Opus51, 321, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_321()
         {
             DM.CreateField("Pasient", "EANLocationId");
         }
 
-        [OpusDB(322, OpusAppVer.Opus51, 322, OpusBuild.nil)]
+        [OpusDB(322, OpusAppVer.Opus51, 322, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_322()
         {
             // Unlike the other calls, this one passes the field definition held in DM.DB instead
@@ -696,14 +696,14 @@ namespace OPUS.DataAccess
 
 
 
-        [OpusDB(700, OpusAppVer.Opus51, 700, OpusBuild.nil)]
+        [OpusDB(700, OpusAppVer.Opus51, 700, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_700()
         {
             // Same varchar(5) as Postadresseregister.Postnr in step 702.
             MSSQLDM.UpdateField("Pasient", "Postnr", FieldType.opVarchar, 5);
         }
 
-        [OpusDB(701, OpusAppVer.Opus60, 701, OpusBuild.nil)]
+        [OpusDB(701, OpusAppVer.Opus60, 701, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_701()
         {
             //--- Journal ---
@@ -717,7 +717,7 @@ namespace OPUS.DataAccess
             MSSQLDM.CreateField("Journal", "PriceCode");
         }
 
-        [OpusDB(702, OpusAppVer.Opus51, 702, OpusBuild.nil)]
+        [OpusDB(702, OpusAppVer.Opus51, 702, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_702()
         {
             //--- Postadresseregister ---
@@ -756,7 +756,7 @@ namespace OPUS.DataAccess
             MSSQLDM.UpdateField("Company", "Navn", FieldType.opVarchar, 50);
         }
 
-        [OpusDB(703, OpusAppVer.Opus51, 703, OpusBuild.nil)]
+        [OpusDB(703, OpusAppVer.Opus51, 703, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_703()
         {
             MSSQLDM.CreateField("ICD10", "ICD10CODE");

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// Changes IBANNr when present and rebuilds the business insert and update procedures. The
         /// same work repeats in 1987.
         /// </summary>
-        [OpusDB(1986, OpusAppVer.Opus70, 1986, OpusBuild.All)]
+        [OpusDB(1986, OpusAppVer.Opus70, 1986, OPUS.Main.OpusBuild.General)]
         public void Update1986()
         {
             if (DM.ObjectExist(ObjectType.Column, "BusinessActor", "IBANNr"))

@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Empty step that only keeps build 1960 in the sequence.
         /// </summary>
-        [OpusDB(1960, OpusAppVer.Opus70, 1960, OpusBuild.All)]
+        [OpusDB(1960, OpusAppVer.Opus70, 1960, OPUS.Main.OpusBuild.General)]
         public void Update1960()
         {
         }

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// number, so keep the two in step when adding an update. The last argument limits which
         /// product builds run the step.
         /// </summary>
-        [OpusDB(1235, OpusAppVer.Opus60, 1235, OpusBuild.Demo)]
+        [OpusDB(1235, OpusAppVer.Opus60, 1235, OPUS.Main.OpusBuild.General)]
         public void Update1235()
         {
             // Priority becomes decimal(9,4): up to 5 digits before the point and 4 after, for
@@ -28,7 +28,7 @@ namespace OPUS.DataAccess
             DM.CreateIndex("lnkPlannerResource", "IX_PK_lnkPlannerResource_Resource_ID_Planner_ID_Priority");
         }
 
-        [OpusDB(1236, OpusAppVer.Opus60, 1236, OpusBuild.Demo)]
+        [OpusDB(1236, OpusAppVer.Opus60, 1236, OPUS.Main.OpusBuild.General)]
         public void Update1236()
         {
             // The view is created and all views are refreshed before EmployeeActor.EmployeeID is
@@ -42,20 +42,20 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectEmployeeList");
         }
 
-        [OpusDB(1237, OpusAppVer.Opus60, 1237, OpusBuild.Demo)]
+        [OpusDB(1237, OpusAppVer.Opus60, 1237, OPUS.Main.OpusBuild.General)]
         public void Update1237()
         {
             DM.CreateSP("InsertActorGroup");
             DM.CreateSP("UpdateActorGroup");
         }
 
-        [OpusDB(1238, OpusAppVer.Opus60, 1238, OpusBuild.Demo)]
+        [OpusDB(1238, OpusAppVer.Opus60, 1238, OPUS.Main.OpusBuild.General)]
         public void Update1238()
         {
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB(1239, OpusAppVer.Opus60, 1239, OpusBuild.Demo)]
+        [OpusDB(1239, OpusAppVer.Opus60, 1239, OPUS.Main.OpusBuild.General)]
         public void Update1239()
         {
             DM.CreateField("UseOfMedicament", "Notes");
@@ -65,19 +65,19 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertUseOfMedicament");
         }
 
-        [OpusDB(1241, OpusAppVer.Opus60, 1241, OpusBuild.Demo)]
+        [OpusDB(1241, OpusAppVer.Opus60, 1241, OPUS.Main.OpusBuild.General)]
         public void Update1241()
         {
             DM.CreateSP("SelectMaterialBondingColor");
         }
 
-        [OpusDB(1242, OpusAppVer.Opus60, 1242, OpusBuild.Demo)]
+        [OpusDB(1242, OpusAppVer.Opus60, 1242, OPUS.Main.OpusBuild.General)]
         public void Update1242()
         {
             DM.CreateSP("SelectMainDataControlFiller");
         }
 
-        [OpusDB(1243, OpusAppVer.Opus60, 1243, OpusBuild.ESAP_ETIK)]
+        [OpusDB(1243, OpusAppVer.Opus60, 1243, OPUS.Main.OpusBuild.General)]
         public void Update1243()
         {
             // Dropping and recreating the column discards every value it held, so existing
@@ -88,7 +88,7 @@ namespace OPUS.DataAccess
             DM.RefreshViews();
         }
 
-        [OpusDB(1245, OpusAppVer.Opus60, 1245, OpusBuild.Demo)]
+        [OpusDB(1245, OpusAppVer.Opus60, 1245, OPUS.Main.OpusBuild.General)]
         public void Update1245()
         {
             DM.CreateIndex("BookingObject", "IX_BookingObject_Start");
@@ -96,7 +96,7 @@ namespace OPUS.DataAccess
             DM.CreateIndex("Phone", "IX_Phone_ActorID_PhoneTypeID");
         }
 
-        [OpusDB( 1246, OpusAppVer.Opus60, 1246, OpusBuild.Demo )]
+        [OpusDB( 1246, OpusAppVer.Opus60, 1246, OPUS.Main.OpusBuild.General )]
         public void Update1246()
         {
             DM.CreateIndex("BookingObject", "IX_BookingObject_ActorID_Start");
@@ -104,13 +104,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB( 1247, OpusAppVer.Opus60, 1247, OpusBuild.Demo )]
+        [OpusDB( 1247, OpusAppVer.Opus60, 1247, OPUS.Main.OpusBuild.General )]
         public void Update1247()
         {
             DM.CreateView("AddressView");
         }
 
-        [OpusDB(1248, OpusAppVer.Opus60, 1248, OpusBuild.Demo)]
+        [OpusDB(1248, OpusAppVer.Opus60, 1248, OPUS.Main.OpusBuild.General)]
         public void Update1248()
         {
             DM.CreateField("BookingModelObject", "SetToBeCalled");
@@ -122,7 +122,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBookingModel");
         }
 
-        [OpusDB(1249, OpusAppVer.Opus60, 1249, OpusBuild.Demo)]
+        [OpusDB(1249, OpusAppVer.Opus60, 1249, OPUS.Main.OpusBuild.General)]
         public void Update1249()
         {
             // UpdatePreDefValue with true refreshes one predefined row, looked up by the enum's
@@ -131,7 +131,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.GantBrowser, true );
         }
 
-        [OpusDB(1250, OpusAppVer.Opus60, 1250, OpusBuild.Demo)]
+        [OpusDB(1250, OpusAppVer.Opus60, 1250, OPUS.Main.OpusBuild.General)]
         public void Update1250()
         {
             DM.CreateSP("InsertBusiness");
@@ -140,7 +140,7 @@ namespace OPUS.DataAccess
             DM.CreateView("Business");
         }
 
-        [OpusDB(1251, OpusAppVer.Opus60, 1251, OpusBuild.Demo)]
+        [OpusDB(1251, OpusAppVer.Opus60, 1251, OPUS.Main.OpusBuild.General)]
         public void Update1251()
         {
             // These procedures were first created by earlier steps. Calling CreateSP again here
@@ -150,19 +150,19 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertEmployee");
         }
 
-        [OpusDB(1252, OpusAppVer.Opus60, 1252, OpusBuild.Demo)]
+        [OpusDB(1252, OpusAppVer.Opus60, 1252, OPUS.Main.OpusBuild.General)]
         public void Update1252()
         {
             DM.CreateSP("SelectEmployeeList");
         }
 
-        [OpusDB(1253, OpusAppVer.Opus60, 1253, OpusBuild.Demo)]
+        [OpusDB(1253, OpusAppVer.Opus60, 1253, OPUS.Main.OpusBuild.General)]
         public void Update1253()
         {
             DM.CreateSP("SelectWorkDayList");
         }
 
-        [OpusDB(1254, OpusAppVer.Opus60, 1254, OpusBuild.Demo)]
+        [OpusDB(1254, OpusAppVer.Opus60, 1254, OPUS.Main.OpusBuild.General)]
         public void Update1254()
         {
             // SelectTodayList is recreated by several steps. The latest step that runs decides
@@ -170,26 +170,26 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB( 1255, OpusAppVer.Opus60, 1255, OpusBuild.Demo )]
+        [OpusDB( 1255, OpusAppVer.Opus60, 1255, OPUS.Main.OpusBuild.General )]
         public void Update1255()
         {
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB( 1256, OpusAppVer.Opus60, 1256, OpusBuild.Demo )]
+        [OpusDB( 1256, OpusAppVer.Opus60, 1256, OPUS.Main.OpusBuild.General )]
         public void Update1256()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
         
-        [OpusDB( 1257, OpusAppVer.Opus60, 1257, OpusBuild.Demo )]
+        [OpusDB( 1257, OpusAppVer.Opus60, 1257, OPUS.Main.OpusBuild.General )]
         public void Update1257()
         {
             DM.CreateSP( "UpdatePatient" );
             DM.CreateSP( "InsertPatient" );
         }
         
-        [OpusDB( 1258, OpusAppVer.Opus60, 1258, OpusBuild.Demo )]
+        [OpusDB( 1258, OpusAppVer.Opus60, 1258, OPUS.Main.OpusBuild.General )]
         public void Update1258()
         {
             // Each code is refreshed in both ItemCode and TreatmentCode, in pairs with the same
@@ -201,32 +201,32 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["TreatmentCode"], (int)TreatmentCode.ProfylaxeMoreThan30Minutes_62, true );
         }
 
-        [OpusDB(1259, OpusAppVer.Opus60, 1259, OpusBuild.Demo)]
+        [OpusDB(1259, OpusAppVer.Opus60, 1259, OPUS.Main.OpusBuild.General)]
         public void Update1259()
         {
             DM.CreateSP("DeletePriceListView");
         }
 
-        [OpusDB(1260, OpusAppVer.Opus60, 1260, OpusBuild.Demo)]
+        [OpusDB(1260, OpusAppVer.Opus60, 1260, OPUS.Main.OpusBuild.General)]
         public void Update1260()
         {
             // This data conversion runs once, as part of this version step.
             DM.RunConvert("Convert6310SetRespBusinessForPatient");
         }
 
-        [OpusDB(1261, OpusAppVer.Opus60, 1261, OpusBuild.Demo)]
+        [OpusDB(1261, OpusAppVer.Opus60, 1261, OPUS.Main.OpusBuild.General)]
         public void Update1261()
         {
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["Setting"], (int)Setting.PlanerTextSendSEJourOK, true );
         }
 
-        [OpusDB( 1262, OpusAppVer.Opus60, 1262, OpusBuild.Demo )]
+        [OpusDB( 1262, OpusAppVer.Opus60, 1262, OPUS.Main.OpusBuild.General )]
         public void Update1262()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(1263, OpusAppVer.Opus60, 1263, OpusBuild.Demo)]
+        [OpusDB(1263, OpusAppVer.Opus60, 1263, OPUS.Main.OpusBuild.General)]
         public void Update1263()
         {
             // SQL Server rejects a type change on a column that still has a default constraint
@@ -240,7 +240,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertPlanner");
         }
 
-        [OpusDB( 1264, OpusAppVer.Opus60, 1264, OpusBuild.Demo )]
+        [OpusDB( 1264, OpusAppVer.Opus60, 1264, OPUS.Main.OpusBuild.General )]
         public void Update1264()
         {
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntityGroup"], (int)EntityGroup.Reports, true );
@@ -254,7 +254,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.BookingReportStatusOK, true );
         }
 
-        [OpusDB(1265, OpusAppVer.Opus60, 1265, OpusBuild.Demo)]
+        [OpusDB(1265, OpusAppVer.Opus60, 1265, OPUS.Main.OpusBuild.General)]
         public void Update1265()
         {
             // Each single quote in the resource text is doubled so that it stays inside the T-SQL
@@ -263,7 +263,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(string.Format("update [VAT] set [VATName] = N'{0}' where [VATID] = {1}", Properties.Resources.ResText_High.Replace("'", "''"), (int)DataAccess.VAT.High));
         }
 
-        [OpusDB( 1266, OpusAppVer.Opus60, 1266, OpusBuild.Demo )]
+        [OpusDB( 1266, OpusAppVer.Opus60, 1266, OPUS.Main.OpusBuild.General )]
         public void Update1266()
         {
             // The index may exist under either of two names. Both are removed so that the column
@@ -287,7 +287,7 @@ namespace OPUS.DataAccess
             DM.CreateIndex("Journal", "IX_Journal_EcoExport_ID" );
         }
 
-        [OpusDB(1267, OpusAppVer.Opus60, 1267, OpusBuild.Demo)]
+        [OpusDB(1267, OpusAppVer.Opus60, 1267, OPUS.Main.OpusBuild.General)]
         public void Update1267()
         {
             // The Reports group and the call-check entity were already refreshed by step 1264.
@@ -296,13 +296,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.BookingReportPatientCallCheck, true );
         }
 
-        [OpusDB(1268, OpusAppVer.Opus60, 1268, OpusBuild.Demo)]
+        [OpusDB(1268, OpusAppVer.Opus60, 1268, OPUS.Main.OpusBuild.General)]
         public void Update1268()
         {
             DM.CreateSP("SelectTodayList");
         }
         
-        [OpusDB(1269, OpusAppVer.Opus60, 1269, OpusBuild.Demo)]
+        [OpusDB(1269, OpusAppVer.Opus60, 1269, OPUS.Main.OpusBuild.General)]
         public void Update1269()
         {
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntityGroup"], (int)EntityGroup.Statistics, true );
@@ -314,13 +314,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.StatisticPatientCancelledLateByPhone, true );
         }
 
-        [OpusDB(1271, OpusAppVer.Opus60, 1271, OpusBuild.Demo)]
+        [OpusDB(1271, OpusAppVer.Opus60, 1271, OPUS.Main.OpusBuild.General)]
         public void Update1271()
         {
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["Setting"], (int)Setting.PlannerTurnSMSReminderOnOff, true );
         }
 
-        [OpusDB(1272, OpusAppVer.Opus60, 1272, OpusBuild.Demo)]
+        [OpusDB(1272, OpusAppVer.Opus60, 1272, OPUS.Main.OpusBuild.General)]
         public void Update1272()
         {
             // These report entities were already refreshed by step 1264. This step refreshes them
@@ -329,38 +329,38 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.BookingReportDentistCheck, true );
         }
 
-        [OpusDB(1273, OpusAppVer.Opus60, 1273, OpusBuild.Demo)]
+        [OpusDB(1273, OpusAppVer.Opus60, 1273, OPUS.Main.OpusBuild.General)]
         public void Update1273()
         {
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.BookingReportDiagnoseStatistic, true );
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.BookingReportPatientAge, true );
         }
 
-        [OpusDB(1274, OpusAppVer.Opus60, 1274, OpusBuild.Demo)]
+        [OpusDB(1274, OpusAppVer.Opus60, 1274, OPUS.Main.OpusBuild.General)]
         public void Update1274()
         {
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.LetterDesigner, true );
         }
 
-        [OpusDB(1275, OpusAppVer.Opus60, 1275, OpusBuild.Demo)]
+        [OpusDB(1275, OpusAppVer.Opus60, 1275, OPUS.Main.OpusBuild.General)]
         public void Update1275()
         {
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB(1276, OpusAppVer.Opus60, 1276, OpusBuild.Demo)]
+        [OpusDB(1276, OpusAppVer.Opus60, 1276, OPUS.Main.OpusBuild.General)]
         public void Update1276()
         {
             DM.CreateSP("SelectBookingDynamicByID");
         }
 
-        [OpusDB(1277, OpusAppVer.Opus60, 1277, OpusBuild.Demo)]
+        [OpusDB(1277, OpusAppVer.Opus60, 1277, OPUS.Main.OpusBuild.General)]
         public void Update1277()
         {
             DM.CreateTable("EmailSetting");
         }
 
-        [OpusDB(1278, OpusAppVer.Opus60, 1278, OpusBuild.Demo)]
+        [OpusDB(1278, OpusAppVer.Opus60, 1278, OPUS.Main.OpusBuild.General)]
         public void Update1278()
         {
             // This step only adds indexes. It changes no data, but building them on large tables
@@ -400,7 +400,7 @@ namespace OPUS.DataAccess
             DM.CreateIndex( "Journal", "IX_Journal_Large_14_B" );
         }
 
-        [OpusDB(1279, OpusAppVer.Opus60, 1279, OpusBuild.Demo)]
+        [OpusDB(1279, OpusAppVer.Opus60, 1279, OPUS.Main.OpusBuild.General)]
         public void Update1279()
         {
             // The Business view is rebuilt before the procedures that follow.
@@ -411,7 +411,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("GetBusinessWithEcoSettings");
         }
 
-        [OpusDB(1280, OpusAppVer.Opus60, 1280, OpusBuild.Demo)]
+        [OpusDB(1280, OpusAppVer.Opus60, 1280, OPUS.Main.OpusBuild.General)]
         public void Update1280()
         {
             // The conversion reads the email sender columns, so it must run before those columns
@@ -421,13 +421,13 @@ namespace OPUS.DataAccess
             DM.DeleteField( "BusinessActor", "EmailSMTPSender" );
         }
 
-        [OpusDB(1281, OpusAppVer.Opus60, 1281, OpusBuild.Demo)]
+        [OpusDB(1281, OpusAppVer.Opus60, 1281, OPUS.Main.OpusBuild.General)]
         public void Update1281()
         {
             DM.CreateIndex( "WorkPeriod", "IX_WorkPeriod_Employee_ID_Deleted_ID" );
         }
 
-        [OpusDB(1283, OpusAppVer.Opus60, 1283, OpusBuild.Demo)]
+        [OpusDB(1283, OpusAppVer.Opus60, 1283, OPUS.Main.OpusBuild.General)]
         public void Update1283()
         {
             // Both link tables are created before their insert, update and delete procedures and
@@ -445,7 +445,7 @@ namespace OPUS.DataAccess
             DM.CreateSP( "SelectPreblockDynamic" );
         }
 
-        [OpusDB( 1284, OpusAppVer.Opus60, 1284, OpusBuild.Demo )]
+        [OpusDB( 1284, OpusAppVer.Opus60, 1284, OPUS.Main.OpusBuild.General )]
         public void Update1284()
         {
             DM.CreateSP("SelectRecordTextTables");
@@ -454,13 +454,13 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Only the Cordelia build runs this step.
         /// </summary>
-        [OpusDB(1286, OpusAppVer.Opus60, 1286, OpusBuild.Cordelia)]
+        [OpusDB(1286, OpusAppVer.Opus60, 1286, OPUS.Main.OpusBuild.General)]
         public void Update1286()
         {
             DM.CreateSP("SelectRecordTextTables");
         }
 
-        [OpusDB( 1288, OpusAppVer.Opus60, 1288, OpusBuild.Demo )]
+        [OpusDB( 1288, OpusAppVer.Opus60, 1288, OPUS.Main.OpusBuild.General )]
         public void Update1288()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
@@ -468,26 +468,26 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertGhostBooking");
         }
 
-        [OpusDB( 1289, OpusAppVer.Opus60, 1289, OpusBuild.Demo )]
+        [OpusDB( 1289, OpusAppVer.Opus60, 1289, OPUS.Main.OpusBuild.General )]
         public void Update1289()
         {
             DM.CreateSP("SelectEmptyWorkingHour");
             DM.CreateSP("SelectEmptyResource");
         }
 
-        [OpusDB( 1290, OpusAppVer.Opus60, 1290, OpusBuild.Demo )]
+        [OpusDB( 1290, OpusAppVer.Opus60, 1290, OPUS.Main.OpusBuild.General )]
         public void Update1290()
         {
             DM.CreateSP("SelectEmptyEmployee");
         }
 
-        [OpusDB( 1291, OpusAppVer.Opus60, 1291, OpusBuild.Demo )]
+        [OpusDB( 1291, OpusAppVer.Opus60, 1291, OPUS.Main.OpusBuild.General )]
         public void Update1291()
         {
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["Setting"], (int)Setting.PlannerLargePlanner, true );
         }
 
-        [OpusDB( 1292, OpusAppVer.Opus60, 1292, OpusBuild.Demo )]
+        [OpusDB( 1292, OpusAppVer.Opus60, 1292, OPUS.Main.OpusBuild.General )]
         public void Update1292()
         {
             // Rows are deleted child tables first: price links, then booking and list links found
@@ -522,13 +522,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["ItemCode"], (int)ItemCode.FastnotOgRemnotOlderDenContention, true );
         }
 
-        [OpusDB( 1293, OpusAppVer.Opus60, 1293, OpusBuild.Demo )]
+        [OpusDB( 1293, OpusAppVer.Opus60, 1293, OPUS.Main.OpusBuild.General )]
         public void Update1293()
         {
             DM.CreateSP("SelectMaterialBondingColor");
         }
 
-        [OpusDB( 1294, OpusAppVer.Opus60, 1294, OpusBuild.Demo )]
+        [OpusDB( 1294, OpusAppVer.Opus60, 1294, OPUS.Main.OpusBuild.General )]
         public void Update1294()
         {
             // Each column change here checks for the column first. Running the step again, or on a
@@ -550,7 +550,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB( 1295, OpusAppVer.Opus60, 1295, OpusBuild.Demo )]
+        [OpusDB( 1295, OpusAppVer.Opus60, 1295, OPUS.Main.OpusBuild.General )]
         public void Update1295()
         {
             // The existence check lets this step run on databases where the column was already
@@ -561,7 +561,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB( 1296, OpusAppVer.Opus60, 1296, OpusBuild.Demo )]
+        [OpusDB( 1296, OpusAppVer.Opus60, 1296, OPUS.Main.OpusBuild.General )]
         public void Update1296()
         {
             // The existence check avoids a duplicate-column failure when Application already has
@@ -571,13 +571,13 @@ namespace OPUS.DataAccess
                 DM.CreateField( "Application", "TestSystem" );
             }
         }
-        [OpusDB( 1297, OpusAppVer.Opus60, 1297, OpusBuild.Demo )]
+        [OpusDB( 1297, OpusAppVer.Opus60, 1297, OPUS.Main.OpusBuild.General )]
         public void Update1297()
         {
             DM.RunConvert("Convert6091_SMS");
         }
 
-        [OpusDB( 1298, OpusAppVer.Opus60, 1298, OpusBuild.Demo )]
+        [OpusDB( 1298, OpusAppVer.Opus60, 1298, OPUS.Main.OpusBuild.General )]
         public void Update1298()
         {
             // The same two permission entities were refreshed by step 1249. Running the refresh
@@ -592,7 +592,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// The build mask is All minus Demo, so every build except Demo runs this step.
         /// </summary>
-        [OpusDB( 1299, OpusAppVer.Opus60, 1299, OpusBuild.All - OpusBuild.Demo)]
+        [OpusDB( 1299, OpusAppVer.Opus60, 1299, OPUS.Main.OpusBuild.General - OPUS.Main.OpusBuild.General)]
         public void Update1299()
         {
             // SQL Server will not drop an index that a foreign key relies on, so both foreign keys
@@ -610,13 +610,13 @@ namespace OPUS.DataAccess
             DM.CreateIndex( "BusinessInt", "IX_BusinessInt_BusinessOPUSID" );
         }
 
-        [OpusDB( 1301, OpusAppVer.Opus60, 1301, OpusBuild.Demo)]
+        [OpusDB( 1301, OpusAppVer.Opus60, 1301, OPUS.Main.OpusBuild.General)]
         public void Update1301()
         {
             DM.CreateSP("InsertGhostBooking");
         }
 
-        [OpusDB( 1302, OpusAppVer.Opus60, 1302, OpusBuild.Demo)]
+        [OpusDB( 1302, OpusAppVer.Opus60, 1302, OPUS.Main.OpusBuild.General)]
         public void Update1302()
         {
             // The same code is refreshed in both TreatmentCode and ItemCode.
@@ -624,25 +624,25 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["ItemCode"], (int)ItemCode.ExtractionWithCementEmergency, true );
         }
 
-        [OpusDB( 1303, OpusAppVer.Opus60, 1303, OpusBuild.Demo)]
+        [OpusDB( 1303, OpusAppVer.Opus60, 1303, OPUS.Main.OpusBuild.General)]
         public void Update1303()
         {
             DM.CreateIndex("SMS", "IX_SMS_SMSID_Type_Status");
         }
 
-        [OpusDB( 1304, OpusAppVer.Opus60, 1304, OpusBuild.Demo)]
+        [OpusDB( 1304, OpusAppVer.Opus60, 1304, OPUS.Main.OpusBuild.General)]
         public void Update1304()
         {
         }
 
-        [OpusDB( 1305, OpusAppVer.Opus60, 1305, OpusBuild.Demo)]
+        [OpusDB( 1305, OpusAppVer.Opus60, 1305, OPUS.Main.OpusBuild.General)]
         public void Update1305()
         {
             DM.CreateSP("SelectBusinessByID");
             DM.CreateView( "Business" );
         }
 
-        [OpusDB( 1306, OpusAppVer.Opus60, 1306, OpusBuild.Demo)]
+        [OpusDB( 1306, OpusAppVer.Opus60, 1306, OPUS.Main.OpusBuild.General)]
         public void Update1306()
         {
             // A missing column is created. An existing one is altered to varchar and made
@@ -657,20 +657,20 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1307, OpusAppVer.Opus60, 1307, OpusBuild.Demo)]
+        [OpusDB(1307, OpusAppVer.Opus60, 1307, OPUS.Main.OpusBuild.General)]
         public void Update1307()
         {
             // LINENO is a reserved word in T-SQL. The brackets let it be used as a column name.
             DM.CreateField("MaterialItem", "[LineNo]");
         }
 
-        [OpusDB(1308, OpusAppVer.Opus60, 1308, OpusBuild.Demo)]
+        [OpusDB(1308, OpusAppVer.Opus60, 1308, OPUS.Main.OpusBuild.General)]
         public void Update1308()
         {
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.MaterialBrowser, true );
         }
 
-        [OpusDB( 1309, OpusAppVer.Opus60, 1309, OpusBuild.Demo)]
+        [OpusDB( 1309, OpusAppVer.Opus60, 1309, OPUS.Main.OpusBuild.General)]
         public void Update1309()
         {
             DM.CreateView("ViewPrices");
@@ -686,7 +686,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePatientFi");
         }
 
-        [OpusDB( 1312, OpusAppVer.Opus60, 1312, OpusBuild.Demo)]
+        [OpusDB( 1312, OpusAppVer.Opus60, 1312, OPUS.Main.OpusBuild.General)]
         public void Update1312()
         {
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["HealthField"], (int)HealthField.HealthCostumer, true );
@@ -696,7 +696,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue( DM.DB.PreDefinedDataTables["HealthField"], (int)HealthField.HealthBleedingDisorder, true );
         }
 
-        [OpusDB( 1313, OpusAppVer.Opus60, 1313, OpusBuild.Demo)]
+        [OpusDB( 1313, OpusAppVer.Opus60, 1313, OPUS.Main.OpusBuild.General)]
         public void Update1313()
         {
             DM.CreateSP("GetBusinessWithEcoSettings");
@@ -710,7 +710,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectRecordTextTables");
         }
 
-        [OpusDB( 1315, OpusAppVer.Opus60, 1315, OpusBuild.Demo)]
+        [OpusDB( 1315, OpusAppVer.Opus60, 1315, OPUS.Main.OpusBuild.General)]
         public void Update1315()
         {
             DM.CreateSP( "SelectEmployeeByID" );
@@ -718,7 +718,7 @@ namespace OPUS.DataAccess
             DM.CreateSP( "UpdateEmployee" );
         }
 
-        [OpusDB( 1316, OpusAppVer.Opus60, 1316, OpusBuild.Demo)]
+        [OpusDB( 1316, OpusAppVer.Opus60, 1316, OPUS.Main.OpusBuild.General)]
         public void Update1316()
         {
             DM.CreateSP("SelectEmployeeList");

@@ -5,12 +5,12 @@ namespace OPUS.DataAccess
     /// its name, and most column additions check ObjectExist first so a repeated run does not try
     /// to add a column that is already there.
     /// </summary>
-    internal class OpusUpdate
+    internal partial class OpusUpdate
     {
         private IDM DM { get; set; }
         private MSSQLDM MSSQLDM { get; set; }
 
-        [OpusDB(1394, OpusAppVer.Opus60, 1394, Main.OpusBuild.E)]
+        [OpusDB(1394, OpusAppVer.Opus60, 1394, OPUS.Main.OpusBuild.General)]
         public void Update1394()
         {
             // Refreshes predefined settings 185 to 211. IDs 202 and 204 are not in this list.
@@ -41,7 +41,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 211, true);
         }
 
-        [OpusDB(1395, OpusAppVer.Opus60, 1395, Main.OpusBuild.H)]
+        [OpusDB(1395, OpusAppVer.Opus60, 1395, OPUS.Main.OpusBuild.General)]
         public void Update1395()
         {
             // Order matters. The foreign key goes first because it depends on the parent's primary
@@ -62,7 +62,7 @@ namespace OPUS.DataAccess
             DM.CreateForeignKey("SeDentalCareContractDiagnosis", "FK_SeDentalCareContract_SeDentalCareContract_ID");
         }
 
-        [OpusDB(1397, OpusAppVer.Opus60, 1397, Main.OpusBuild.H)]
+        [OpusDB(1397, OpusAppVer.Opus60, 1397, OPUS.Main.OpusBuild.General)]
         public void Update1397()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeFkPatientActor", "FKRegistered"))
@@ -71,13 +71,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1398, OpusAppVer.Opus60, 1398, Main.OpusBuild.E)]
+        [OpusDB(1398, OpusAppVer.Opus60, 1398, OPUS.Main.OpusBuild.General)]
         public void Update1398()
         {
             DM.CreateSP("SelectEmployeeByID");
         }
 
-        [OpusDB(1399, OpusAppVer.Opus60, 1399, Main.OpusBuild.H)]
+        [OpusDB(1399, OpusAppVer.Opus60, 1399, OPUS.Main.OpusBuild.General)]
         public void Update1399()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeFkPatientActor", "RecordMessageStartTreatment"))
@@ -94,13 +94,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertSeFKPatient");
         }
 
-        [OpusDB(1401, OpusAppVer.Opus60, 1401, Main.OpusBuild.E)]
+        [OpusDB(1401, OpusAppVer.Opus60, 1401, OPUS.Main.OpusBuild.General)]
         public void Update1401()
         {
             DM.CreateField("Certificate", "DatabaseCreationDate");
         }
 
-        [OpusDB(1402, OpusAppVer.Opus60, 1402, Main.OpusBuild.H)]
+        [OpusDB(1402, OpusAppVer.Opus60, 1402, OPUS.Main.OpusBuild.General)]
         public void Update1402()
         {
             try
@@ -122,21 +122,21 @@ namespace OPUS.DataAccess
             DM.CreateTable("SEClaimMessageTreatments");
         }
 
-        [OpusDB(1404, OpusAppVer.Opus60, 1404, Main.OpusBuild.E)]
+        [OpusDB(1404, OpusAppVer.Opus60, 1404, OPUS.Main.OpusBuild.General)]
         public void Update1404()
         {
             DM.CreateSP("InsertPatient");
             DM.CreateSP("UpdatePatient");
         }
 
-        [OpusDB(1405, OpusAppVer.Opus60, 1405, Main.OpusBuild.H)]
+        [OpusDB(1405, OpusAppVer.Opus60, 1405, OPUS.Main.OpusBuild.General)]
         public void Update1405()
         {
             DM.CreateSP("UpdateSeFKPatient");
             DM.CreateSP("InsertSeFKPatient");
         }
 
-        [OpusDB(1408, OpusAppVer.Opus60, 1408, Main.OpusBuild.H)]
+        [OpusDB(1408, OpusAppVer.Opus60, 1408, OPUS.Main.OpusBuild.General)]
         public void Update1408()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "Active"))
@@ -145,7 +145,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1410, OpusAppVer.Opus60, 1410, Main.OpusBuild.H)]
+        [OpusDB(1410, OpusAppVer.Opus60, 1410, OPUS.Main.OpusBuild.General)]
         public void Update1410()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessageTreatments", "PlannedTreatmentDate"))
@@ -154,7 +154,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1412, OpusAppVer.Opus60, 1412, Main.OpusBuild.H)]
+        [OpusDB(1412, OpusAppVer.Opus60, 1412, OPUS.Main.OpusBuild.General)]
         public void Update1412()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "Treated"))
@@ -163,7 +163,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1414, OpusAppVer.Opus60, 1414, Main.OpusBuild.H)]
+        [OpusDB(1414, OpusAppVer.Opus60, 1414, OPUS.Main.OpusBuild.General)]
         public void Update1414()
         {
             // The old PreAssessmentClaim column is removed and replaced by
@@ -178,7 +178,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1416, OpusAppVer.Opus60, 1416, Main.OpusBuild.H)]
+        [OpusDB(1416, OpusAppVer.Opus60, 1416, OPUS.Main.OpusBuild.General)]
         public void Update1416()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessageTreatments", "PreAssessmentPlannedRecord_ID"))
@@ -187,7 +187,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1418, OpusAppVer.Opus60, 1418, Main.OpusBuild.H)]
+        [OpusDB(1418, OpusAppVer.Opus60, 1418, OPUS.Main.OpusBuild.General)]
         public void Update1418()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeReferencePriceList", "AlternateTreatment"))
@@ -196,13 +196,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1420, OpusAppVer.Opus60, 1420, Main.OpusBuild.E)]
+        [OpusDB(1420, OpusAppVer.Opus60, 1420, OPUS.Main.OpusBuild.General)]
         public void Update1420()
         {
             DM.CreateSP("SelectPriceListViewByPriceListID");
         }
 
-        [OpusDB(1421, OpusAppVer.Opus60, 1421,Main.OpusBuild.H)]
+        [OpusDB(1421, OpusAppVer.Opus60, 1421,OPUS.Main.OpusBuild.General)]
         public void Update1421()
         {
             // The ClaimID column is widened to varchar(50) before the conversion runs.
@@ -210,7 +210,7 @@ namespace OPUS.DataAccess
             DM.RunConvert("Convert6043_InsuranceListSe");
         }
 
-        [OpusDB(1423, OpusAppVer.Opus60, 1423, Main.OpusBuild.E)]
+        [OpusDB(1423, OpusAppVer.Opus60, 1423, OPUS.Main.OpusBuild.General)]
         public void Update1423()
         {
             int err = 0;
@@ -252,7 +252,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1424, OpusAppVer.Opus60, 1424, Main.OpusBuild.H)]
+        [OpusDB(1424, OpusAppVer.Opus60, 1424, OPUS.Main.OpusBuild.General)]
         public void Update1424()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeFKResponseMessage", "SeFKResponseMessageID"))
@@ -261,19 +261,19 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1426, OpusAppVer.Opus60, 1426, Main.OpusBuild.H)]
+        [OpusDB(1426, OpusAppVer.Opus60, 1426, OPUS.Main.OpusBuild.General)]
         public void Update1426()
         {
             DM.CreateSP("SelectRecordTextTables");
         }
 
-        [OpusDB(1428, OpusAppVer.Opus60, 1428, Main.OpusBuild.E)]
+        [OpusDB(1428, OpusAppVer.Opus60, 1428, OPUS.Main.OpusBuild.General)]
         public void Update1428()
         {
             DM.CreateTable("ExaminationForm");
         }
         
-        [OpusDB(1429, OpusAppVer.Opus60, 1429, Main.OpusBuild.H)]
+        [OpusDB(1429, OpusAppVer.Opus60, 1429, OPUS.Main.OpusBuild.General)]
         public void Update1429()
         {
             int err = 0;
@@ -293,7 +293,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1431, OpusAppVer.Opus60, 1431, Main.OpusBuild.E)]
+        [OpusDB(1431, OpusAppVer.Opus60, 1431, OPUS.Main.OpusBuild.General)]
         public void Update1431()
         {
             // The index is dropped before TakstID is altered and re-created afterwards. SQL Server
@@ -303,7 +303,7 @@ namespace OPUS.DataAccess
             DM.CreateIndex("Journal", "IX_Journal_Large_8_A");
         }
 
-        [OpusDB(1432, OpusAppVer.Opus60, 1432, Main.OpusBuild.H)]
+        [OpusDB(1432, OpusAppVer.Opus60, 1432, OPUS.Main.OpusBuild.General)]
         public void Update1432()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "FKResponseMessage"))
@@ -312,7 +312,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1434, OpusAppVer.Opus60, 1434, Main.OpusBuild.E)]
+        [OpusDB(1434, OpusAppVer.Opus60, 1434, OPUS.Main.OpusBuild.General)]
         public void Update1434()
         {
             // SelectEmployeeByID was already created in Update1398 and is rebuilt here along with
@@ -323,7 +323,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateEmployee");
         }
 
-        [OpusDB(1435, OpusAppVer.Opus60, 1435, Main.OpusBuild.H)]
+        [OpusDB(1435, OpusAppVer.Opus60, 1435, OPUS.Main.OpusBuild.General)]
         public void Update1435()
         {
             DM.CreateTable("SePreDefDentalContract");
@@ -331,13 +331,13 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB(1439, OpusAppVer.Opus60, 1439, Main.OpusBuild.H | Main.OpusBuild.G)]
+        [OpusDB(1439, OpusAppVer.Opus60, 1439, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update1439()
         {
             DM.RunConvert("Convert6362_RefHonToTechnicianAmount");
         }
 
-        [OpusDB(1441, OpusAppVer.Opus60, 1441, Main.OpusBuild.E)]
+        [OpusDB(1441, OpusAppVer.Opus60, 1441, OPUS.Main.OpusBuild.General)]
         public void Update1441()
         {
             DM.CreateIndex("Journal", "IX_Journal_BehDato");
@@ -346,7 +346,7 @@ namespace OPUS.DataAccess
             DM.UpdateField("SeClaimMessage", "ClaimID", FieldType.opVarchar, 50);
         }
 
-        [OpusDB(1442, OpusAppVer.Opus60, 1442, Main.OpusBuild.H)]
+        [OpusDB(1442, OpusAppVer.Opus60, 1442, OPUS.Main.OpusBuild.General)]
         public void Update1442()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "OpusClaimAmountResult"))
@@ -355,13 +355,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1443, OpusAppVer.Opus60, 1443, Main.OpusBuild.H)]
+        [OpusDB(1443, OpusAppVer.Opus60, 1443, OPUS.Main.OpusBuild.General)]
         public void Update1443()
         {
             DM.RunConvert("Convert6365_ReOrgClaimAmountResults");
         }
 
-        [OpusDB(1444, OpusAppVer.Opus60, 1444, Main.OpusBuild.H)]
+        [OpusDB(1444, OpusAppVer.Opus60, 1444, OPUS.Main.OpusBuild.General)]
         public void Update1444()
         {
             // A table holds only one primary key. The GUID-named key must be gone before the
@@ -378,7 +378,7 @@ namespace OPUS.DataAccess
             }
         }
         
-        [OpusDB(1446, OpusAppVer.Opus60, 1446, Main.OpusBuild.E)]
+        [OpusDB(1446, OpusAppVer.Opus60, 1446, OPUS.Main.OpusBuild.General)]
         public void Update1446()
         {
             DM.CreateSP("InsertPatient");
@@ -395,19 +395,19 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateCustomer");
         }
 
-        [OpusDB(1447, OpusAppVer.Opus60, 1447, Main.OpusBuild.E)]
+        [OpusDB(1447, OpusAppVer.Opus60, 1447, OPUS.Main.OpusBuild.General)]
         public void Update1447()
         {
             DM.RunConvert("Convert6375_Update0AmountPaymentResponse");
         }
 
-        [OpusDB(1448, OpusAppVer.Opus60, 1448, Main.OpusBuild.E)]
+        [OpusDB(1448, OpusAppVer.Opus60, 1448, OPUS.Main.OpusBuild.General)]
         public void Update1448()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"] , 99 , true);
         }
 
-        [OpusDB(1449, OpusAppVer.Opus60, 1449, Main.OpusBuild.A)]
+        [OpusDB(1449, OpusAppVer.Opus60, 1449, OPUS.Main.OpusBuild.General)]
         public void Update1449()
         {
             int err = 0;
@@ -430,14 +430,14 @@ namespace OPUS.DataAccess
             " VALUES ('ALV 8',8)", ref err, ref errmsg);
         }
 
-        [OpusDB(1451, OpusAppVer.Opus60, 1451, Main.OpusBuild.H)]
+        [OpusDB(1451, OpusAppVer.Opus60, 1451, OPUS.Main.OpusBuild.General)]
         public void Update1451()
         {
             DM.CreateIndex("CustomerActor", "IX_CustomerActor_CustomerNo");
             DM.CreateIndex("SeClaimMessage", "IX_SeClaimMessage_ClaimID");
         }
 
-        [OpusDB(1453, OpusAppVer.Opus60, 1453, Main.OpusBuild.E)]
+        [OpusDB(1453, OpusAppVer.Opus60, 1453, OPUS.Main.OpusBuild.General)]
         public void Update1453()
         {
             // Permission entities 101 and 100 are refreshed here. 99 was handled in Update1448.
@@ -445,7 +445,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 100, true);
         }
 
-        [OpusDB(1454, OpusAppVer.Opus60, 1454, Main.OpusBuild.E)]
+        [OpusDB(1454, OpusAppVer.Opus60, 1454, OPUS.Main.OpusBuild.General)]
         public void Update1454()
         {
             // The column must exist before Convert6380 runs, since the conversion follows it
@@ -457,7 +457,7 @@ namespace OPUS.DataAccess
             DM.RunConvert("Convert6380_InsuranceList_GUID");
         }
 
-        [OpusDB(1455, OpusAppVer.Opus60, 1455, Main.OpusBuild.H)]
+        [OpusDB(1455, OpusAppVer.Opus60, 1455, OPUS.Main.OpusBuild.General)]
         public void Update1455()
         {
             // Only databases whose starting version is above 60000 get the social insurance
@@ -470,7 +470,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1457, OpusAppVer.Opus60, 1457, Main.OpusBuild.E)]
+        [OpusDB(1457, OpusAppVer.Opus60, 1457, OPUS.Main.OpusBuild.General)]
         public void Update1457()
         {
             // Each Abonnement column is added only if missing, so the three additions do not
@@ -491,7 +491,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1458, OpusAppVer.Opus60, 1458, Main.OpusBuild.H)]
+        [OpusDB(1458, OpusAppVer.Opus60, 1458, OPUS.Main.OpusBuild.General)]
         public void Update1458()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SePatientActor", "FreePrescriptionCardDateEnd"))
@@ -509,7 +509,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePatientSe");
         }
 
-        [OpusDB(1460, OpusAppVer.Opus60, 1460, Main.OpusBuild.E)]
+        [OpusDB(1460, OpusAppVer.Opus60, 1460, OPUS.Main.OpusBuild.General)]
         public void Update1460()
         {
             int err = 0;
@@ -538,7 +538,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1461, OpusAppVer.Opus60, 1461, Main.OpusBuild.H)]
+        [OpusDB(1461, OpusAppVer.Opus60, 1461, OPUS.Main.OpusBuild.General)]
         public void Update1461()
         {
             // New columns are added first, then the obsolete ones are removed, and finally the two
@@ -593,7 +593,7 @@ namespace OPUS.DataAccess
             DM.UpdateField("SeDentalCareContract", "ProviderName", FieldType.opVarchar, 100, true);
         }
 
-        [OpusDB(1463, OpusAppVer.Opus60, 1463, Main.OpusBuild.E)]
+        [OpusDB(1463, OpusAppVer.Opus60, 1463, OPUS.Main.OpusBuild.General)]
         public void Update1463()
         {
             int err = 0;
@@ -608,7 +608,7 @@ namespace OPUS.DataAccess
             ref err, ref errmsg);
         }
 
-        [OpusDB(1464, OpusAppVer.Opus60, 1464, Main.OpusBuild.H)]
+        [OpusDB(1464, OpusAppVer.Opus60, 1464, OPUS.Main.OpusBuild.General)]
         public void Update1464()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeDentalCareContractMessage", "ATBDemandAmount"))
@@ -621,7 +621,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("SeDentalCareContractMessage", "Treated");
             }
         }
-        [OpusDB(1466, OpusAppVer.Opus60, 1466, Main.OpusBuild.A)]
+        [OpusDB(1466, OpusAppVer.Opus60, 1466, OPUS.Main.OpusBuild.General)]
         public void Update1466()
         {
             // Each code number is refreshed in both the TreatmentCode and the ItemCode predefined

@@ -7,7 +7,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Writes predefined Setting rows 301 and 302.
         /// </summary>
-        [OpusDB(1988, OpusAppVer.Opus71, 1988, OpusBuild.All)]
+        [OpusDB(1988, OpusAppVer.Opus71, 1988, OPUS.Main.OpusBuild.General)]
         public void Update1988()
         {
             this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["Setting"], 301, true);

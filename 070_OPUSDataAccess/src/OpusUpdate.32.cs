@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// Copies every type-100 report text as a type-101 row. The label comes from resources and
         /// is placed inside single quotes in the SQL.
         /// </summary>
-        [OpusDB(1990, OpusAppVer.Opus70, 1990, OpusBuild.All)]
+        [OpusDB(1990, OpusAppVer.Opus70, 1990, OPUS.Main.OpusBuild.General)]
         public void Update1990()
         {
             // If the label contains a single quote, the statement breaks. Running the step again

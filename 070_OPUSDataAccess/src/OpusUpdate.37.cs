@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
         /// Builds the booking log: the table, the encrypt and decrypt functions, and an insert
         /// trigger that fills the table.
         /// </summary>
-        [OpusDB(1996, OpusAppVer.Opus70, 1996, OpusBuild.All)]
+        [OpusDB(1996, OpusAppVer.Opus70, 1996, OPUS.Main.OpusBuild.General)]
         public void Update1996()
         {
             // The table must exist before the trigger is created, because the trigger inserts into

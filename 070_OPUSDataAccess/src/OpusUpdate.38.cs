@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// Runs once for build 1958; it makes a permission default, remaps social insurance
         /// references and then repoints treatment rows to new insurance identifiers.
         /// </summary>
-        [OpusDB(1958, OpusAppVer.Opus70, 1958, OpusBuild.All)]
+        [OpusDB(1958, OpusAppVer.Opus70, 1958, OPUS.Main.OpusBuild.General)]
         public void Update1958()
         {
             // Writes predefined PermissionEntity row 60 from the built-in defaults, using the same

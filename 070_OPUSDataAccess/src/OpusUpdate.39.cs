@@ -15,14 +15,12 @@ namespace OPUS.DataAccess {
     /// check, so a rerun does not fail on objects that already exist. CreateSP and CreateView calls
     /// are made without a check.
     /// </summary>
-    internal class OpusUpdate {
+    internal partial class OpusUpdate {
 
-        IDM DM { get; set; }
-        MSSQLDM MSSQLDM { get; set; }
         
         #region OpusUpdate Functions
 
-        [OpusDB(1997, OpusAppVer.Opus71, 1997, OpusBuild.MaxValue)]
+        [OpusDB(1997, OpusAppVer.Opus71, 1997, OPUS.Main.OpusBuild.General)]
         public void Update1997() {
 
             // The history table and both string functions must exist before the trigger that
@@ -144,7 +142,7 @@ namespace OPUS.DataAccess {
         }
 
 
-        [OpusDB(1998, OpusAppVer.Opus71, 1998, OpusBuild.MaxValue)]
+        [OpusDB(1998, OpusAppVer.Opus71, 1998, OPUS.Main.OpusBuild.General)]
         public void Update1998() {
             // CountryCode to PatientActor
             if (!DM.ObjectExist(ObjectType.Column, "NoPatientActor", "CountryCode")) {
@@ -156,7 +154,7 @@ namespace OPUS.DataAccess {
             DM.CreateSP("UpdatePatientNo");
         }
 
-        [OpusDB(1999, OpusAppVer.Opus71, 1999, OpusBuild.MaxValue)]
+        [OpusDB(1999, OpusAppVer.Opus71, 1999, OPUS.Main.OpusBuild.General)]
         public void Update1999() {
             // Add new table to Model
             if (!DM.ObjectExist(ObjectType.Table, "kjoBehAvtaleTermin", "kjoBehAvtaleTermin")) {
@@ -168,7 +166,7 @@ namespace OPUS.DataAccess {
             DM.RunConvert("Convert7100kjoBehAvtale");
         }
 
-        [OpusDB(2000, OpusAppVer.Opus71, 2000, OpusBuild.MaxValue)]
+        [OpusDB(2000, OpusAppVer.Opus71, 2000, OPUS.Main.OpusBuild.General)]
         public void Update2000() {
             //Update DK Account Number to Six
             DM.UpdateField("User", "ShortName", FieldType.opVarchar, 6);
@@ -193,21 +191,21 @@ namespace OPUS.DataAccess {
             DM.CreateSP("UpdateCustomer");
         }
 
-        [OpusDB(2001, OpusAppVer.Opus71, 2001, OpusBuild.MaxValue)]
+        [OpusDB(2001, OpusAppVer.Opus71, 2001, OPUS.Main.OpusBuild.General)]
         public void Update2001() {
             //Add new Settings value
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
                                     (int)SettingType.SpinningPic, true);
         }
 
-        [OpusDB(2002, OpusAppVer.Opus71, 2002, OpusBuild.MaxValue)]
+        [OpusDB(2002, OpusAppVer.Opus71, 2002, OPUS.Main.OpusBuild.General)]
         public void Update2002() {
             //Add new Settings value
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
                                     (int)SettingType.TimeLogType, true);
         }
 
-        [OpusDB(2003, OpusAppVer.Opus71, 2003, OpusBuild.MaxValue)]
+        [OpusDB(2003, OpusAppVer.Opus71, 2003, OPUS.Main.OpusBuild.General)]
         public void Update2003() {
             //Add new table for dynamic printouts
             if (!DM.ObjectExist(ObjectType.Table, "DynamicPrintouts", "DynamicPrintouts")) {
@@ -215,7 +213,7 @@ namespace OPUS.DataAccess {
             }
         }
 
-        [OpusDB(2004, OpusAppVer.Opus71, 2004, OpusBuild.MaxValue)]
+        [OpusDB(2004, OpusAppVer.Opus71, 2004, OPUS.Main.OpusBuild.General)]
         public void Update2004() {
             //Update goAvbeidVenteperiode
             DM.CreateFunction("SetTime");
@@ -223,7 +221,7 @@ namespace OPUS.DataAccess {
             DM.CreateSP("SearchFreeWorkPeriods");
         }
 
-        [OpusDB(2005, OpusAppVer.Opus70, 2005, OpusBuild.MaxValue)]
+        [OpusDB(2005, OpusAppVer.Opus70, 2005, OPUS.Main.OpusBuild.General)]
         public void Update2005() {
             // For these enum values GetHashCode yields the underlying integer, which is passed as
             // the predefined value's key.
@@ -231,12 +229,12 @@ namespace OPUS.DataAccess {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.MessageReceiver.GetHashCode(), true);
         }
 
-        [OpusDB(2006, OpusAppVer.Opus71, 2006, OpusBuild.MaxValue)]
+        [OpusDB(2006, OpusAppVer.Opus71, 2006, OPUS.Main.OpusBuild.General)]
         public void Update2006() {
             DM.CreateSP("SearchFreeWorkPeriods");
         }
 
-        [OpusDB(2007, OpusAppVer.Opus71, 2007, OpusBuild.MaxValue)]
+        [OpusDB(2007, OpusAppVer.Opus71, 2007, OPUS.Main.OpusBuild.General)]
         public void Update2007() {
             if (!DM.ObjectExist(ObjectType.Column, "Health", "GeneralPractitionerName")) {
                 DM.CreateField("Health", "GeneralPractitionerName");
@@ -250,11 +248,11 @@ namespace OPUS.DataAccess {
             DM.CreateSP("UpdateHealth");
         }
 
-        [OpusDB(2008, OpusAppVer.Opus70, 2008, OpusBuild.MaxValue)]
+        [OpusDB(2008, OpusAppVer.Opus70, 2008, OPUS.Main.OpusBuild.General)]
         public void Update2008() {
         }
 
-        [OpusDB(2009, OpusAppVer.Opus71, 2009, OpusBuild.MaxValue)]
+        [OpusDB(2009, OpusAppVer.Opus71, 2009, OPUS.Main.OpusBuild.General)]
         public void Update2009() {
 
             //Add new entity county
@@ -298,14 +296,14 @@ namespace OPUS.DataAccess {
             DM.CreateSP("UpdateCustomer");
         }
 
-        [OpusDB(2010, OpusAppVer.Opus71, 2010, OpusBuild.MaxValue)]
+        [OpusDB(2010, OpusAppVer.Opus71, 2010, OPUS.Main.OpusBuild.General)]
         public void Update2010() {
             DM.CreateView("BPatient");
             DM.CreateSP("InsertPatient");
             DM.CreateSP("UpdatePatient");
         }
 
-        [OpusDB(2011, OpusAppVer.Opus70, 2011, OpusBuild.MaxValue)]
+        [OpusDB(2011, OpusAppVer.Opus70, 2011, OPUS.Main.OpusBuild.General)]
         public void Update2011() {
             //Add new Settings value
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
@@ -317,7 +315,7 @@ namespace OPUS.DataAccess {
 
         }
 
-        [OpusDB(2012, OpusAppVer.Opus71, 2012, OpusBuild.MaxValue)]
+        [OpusDB(2012, OpusAppVer.Opus71, 2012, OPUS.Main.OpusBuild.General)]
         public void Update2012()
         {
             //Add new Entities
@@ -328,7 +326,7 @@ namespace OPUS.DataAccess {
                                     Entity.GlobalSearch.GetHashCode(), true);
         }
         
-        [OpusDB(2013, OpusAppVer.Opus71, 2013, OpusBuild.MaxValue)]
+        [OpusDB(2013, OpusAppVer.Opus71, 2013, OPUS.Main.OpusBuild.General)]
         public void Update2013()
         {
             //Add new Setting for printIDLabelAfterSave
@@ -336,7 +334,7 @@ namespace OPUS.DataAccess {
                                     (int)SettingType.PrintIDLabelAfterSave, true);
         }
 
-        [OpusDB(2014, OpusAppVer.Opus70, 2014, OpusBuild.MaxValue)]
+        [OpusDB(2014, OpusAppVer.Opus70, 2014, OPUS.Main.OpusBuild.General)]
         public void Update2014()
         {
             DM.CreateView("PivotBooking");
@@ -349,7 +347,7 @@ namespace OPUS.DataAccess {
             MSSQLDM.ExecuteSQL("UPDATE PivotGridReportSource SET ColumnMappingXML ='" + Staticvalues.PivotBooking_NO() + "' WHERE PivotGridReportSourceGUID = '2C837B18-7495-4357-9AE4-EF8374200B2A' ");
         }
 
-        [OpusDB(2015, OpusAppVer.Opus70, 2015, OpusBuild.MaxValue)]
+        [OpusDB(2015, OpusAppVer.Opus70, 2015, OPUS.Main.OpusBuild.General)]
         public void Update2015()
         {
             // Rate and Amount are set to the same value. Only the row matching both the price list
@@ -359,14 +357,14 @@ namespace OPUS.DataAccess {
             MSSQLDM.ExecuteSQL("UPDATE InsuranceRatesNo SET Rate = 415, Amount = 415  WHERE (PriceList_GUID = '51111B6F-9BE1-4C75-A3AA-8B0EE45FFCDF') AND (Insurance_GUID = '73E6C9D4-F74A-457F-BBA0-A2E4A093FA96') ");
         }
 
-        [OpusDB(2016, OpusAppVer.Opus71, 2016, OpusBuild.MaxValue)]
+        [OpusDB(2016, OpusAppVer.Opus71, 2016, OPUS.Main.OpusBuild.General)]
         public void Update2016()
         {
             //Update goAvbeidVenteperiode
             DM.CreateSP("SearchFreeWorkPeriods");
         }
 
-        [OpusDB(2017, OpusAppVer.Opus71, 2017, OpusBuild.MaxValue)]
+        [OpusDB(2017, OpusAppVer.Opus71, 2017, OPUS.Main.OpusBuild.General)]
 
         public void Update2017() {
             //Add new table for county invoices
@@ -375,7 +373,7 @@ namespace OPUS.DataAccess {
             }
         }
 
-        [OpusDB(2018, OpusAppVer.Opus71, 2018, OpusBuild.MaxValue)]
+        [OpusDB(2018, OpusAppVer.Opus71, 2018, OPUS.Main.OpusBuild.General)]
 
         public void Update2018() {
             //Add new permissions
@@ -389,7 +387,7 @@ namespace OPUS.DataAccess {
                                     Entity.PatientNoBatch_Canceled.GetHashCode(), true);
         }
 
-        [OpusDB(2019, OpusAppVer.Opus70, 2019, OpusBuild.MaxValue)]
+        [OpusDB(2019, OpusAppVer.Opus70, 2019, OPUS.Main.OpusBuild.General)]
         public void Update2019()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
@@ -404,30 +402,30 @@ namespace OPUS.DataAccess {
                                     StaticData.TreatmentCode.uUro_IUP, true);
         }
 
-        [OpusDB(2020, OpusAppVer.Opus71, 2020, OpusBuild.MaxValue)]
+        [OpusDB(2020, OpusAppVer.Opus71, 2020, OPUS.Main.OpusBuild.General)]
         public void Update2020()
         {
             // FieldName is widened to 300 characters.
             DM.UpdateField("HealthField", "FieldName", FieldType.opVarchar, 300, false);
         }
 
-        [OpusDB(2022, OpusAppVer.Opus71, 2022, OpusBuild.MaxValue)]
+        [OpusDB(2022, OpusAppVer.Opus71, 2022, OPUS.Main.OpusBuild.General)]
         public void Update2022() {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"],
                                     Entity.PatientNoPrint.GetHashCode(), true);
         }
 
-        [OpusDB(2023, OpusAppVer.Opus71, 2023, OpusBuild.MaxValue)]
+        [OpusDB(2023, OpusAppVer.Opus71, 2023, OPUS.Main.OpusBuild.General)]
         public void Update2023() {
             DM.CreateSP("InsertBookingHistory");
         }
 
-        [OpusDB(2024, OpusAppVer.Opus70, 2024, OpusBuild.MaxValue)]
+        [OpusDB(2024, OpusAppVer.Opus70, 2024, OPUS.Main.OpusBuild.General)]
         public void Update2024()
         {
         }
 
-        [OpusDB(2025, OpusAppVer.Opus71, 2025, OpusBuild.MaxValue)]  
+        [OpusDB(2025, OpusAppVer.Opus71, 2025, OPUS.Main.OpusBuild.General)]  
 
         public void Update2025() {
             //Add new Settings value
@@ -435,7 +433,7 @@ namespace OPUS.DataAccess {
                                     (int)SettingType.InvoiceComponentCheck, true);
         }
 
-        [OpusDB(2026, OpusAppVer.Opus71, 2026, OpusBuild.MaxValue)]
+        [OpusDB(2026, OpusAppVer.Opus71, 2026, OPUS.Main.OpusBuild.General)]
         public void Update2026()
         {
             //Add new permissions
@@ -455,12 +453,12 @@ namespace OPUS.DataAccess {
             }
         }
 
-        [OpusDB(2027, OpusAppVer.Opus71, 2027, OpusBuild.MaxValue)]
+        [OpusDB(2027, OpusAppVer.Opus71, 2027, OPUS.Main.OpusBuild.General)]
         public void Update2027() {
             DM.CreateSP("DeleteBookingModel");
         }
 
-        [OpusDB(2028, OpusAppVer.Opus71, 2028, OpusBuild.MaxValue)]
+        [OpusDB(2028, OpusAppVer.Opus71, 2028, OPUS.Main.OpusBuild.General)]
 
         public void Update2028() {
             //Add new Settings value
@@ -468,7 +466,7 @@ namespace OPUS.DataAccess {
                                     (int)SettingType.UsePEMessage, true);
         }
 
-        [OpusDB(2029, OpusAppVer.Opus70, 2029, OpusBuild.MaxValue)]
+        [OpusDB(2029, OpusAppVer.Opus70, 2029, OPUS.Main.OpusBuild.General)]
         public void Update2029()
         {
             if (!DM.ObjectExist(ObjectType.Column, "NoNAV0807", "Field_6_4_1")) {
@@ -500,7 +498,7 @@ namespace OPUS.DataAccess {
             }
         }
 
-        [OpusDB(2030, OpusAppVer.Opus71, 2030, OpusBuild.MaxValue)]
+        [OpusDB(2030, OpusAppVer.Opus71, 2030, OPUS.Main.OpusBuild.General)]
         public void Update2030() {
 
             if (!DM.ObjectExist(ObjectType.Column, "EmailSetting", "RequireSSL")) {
@@ -508,46 +506,46 @@ namespace OPUS.DataAccess {
             }
         }
 
-        [OpusDB(2031, OpusAppVer.Opus70, 2031, OpusBuild.MaxValue)]
+        [OpusDB(2031, OpusAppVer.Opus70, 2031, OPUS.Main.OpusBuild.General)]
         public void Update2031() {
 
             //Remove space before a dot
             MSSQLDM.ExecuteSQL("UPDATE SMSText SET Text = REPLACE(Text, ' .', '.')");
         }
 
-        [OpusDB(2032, OpusAppVer.Opus70, 2032, OpusBuild.MaxValue)]
+        [OpusDB(2032, OpusAppVer.Opus70, 2032, OPUS.Main.OpusBuild.General)]
         public void Update2032()
         {
 
         }
 
-        [OpusDB(2033, OpusAppVer.Opus71, 2033, OpusBuild.MaxValue)]
+        [OpusDB(2033, OpusAppVer.Opus71, 2033, OPUS.Main.OpusBuild.General)]
         public void Update2033() {
 
             DM.CreateSP("InsertPatient");
             DM.CreateSP("UpdatePatient");  
         }
 
-        [OpusDB(2034, OpusAppVer.Opus71, 2034, OpusBuild.MaxValue)]
+        [OpusDB(2034, OpusAppVer.Opus71, 2034, OPUS.Main.OpusBuild.General)]
         public void Update2034() {
         }
 
-        [OpusDB(2035, OpusAppVer.Opus70, 2035, OpusBuild.MaxValue)]
+        [OpusDB(2035, OpusAppVer.Opus70, 2035, OPUS.Main.OpusBuild.General)]
         public void Update2035() {
 
         }
 
-        [OpusDB(2036, OpusAppVer.Opus71, 2036, OpusBuild.MaxValue)]
+        [OpusDB(2036, OpusAppVer.Opus71, 2036, OPUS.Main.OpusBuild.General)]
         public void Update2036() {
 
         }
 
-        [OpusDB(2037, OpusAppVer.Opus70, 2037, OpusBuild.MaxValue)]
+        [OpusDB(2037, OpusAppVer.Opus70, 2037, OPUS.Main.OpusBuild.General)]
         public void Update2037() {
 
         }
 
-        [OpusDB(2038, OpusAppVer.Opus71, 2038, OpusBuild.MaxValue)]
+        [OpusDB(2038, OpusAppVer.Opus71, 2038, OPUS.Main.OpusBuild.General)]
         public void Update2038() {
             //Add new permissions
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"],
@@ -556,12 +554,12 @@ namespace OPUS.DataAccess {
                                     Entity.SelectEditPatientInExam.GetHashCode(), true);
         }
 
-        [OpusDB(2039, OpusAppVer.Opus71, 2039, OpusBuild.MaxValue)]
+        [OpusDB(2039, OpusAppVer.Opus71, 2039, OPUS.Main.OpusBuild.General)]
         public void Update2039() {
             
         }
 
-        [OpusDB(2040, OpusAppVer.Opus71, 2040, OpusBuild.MaxValue)]
+        [OpusDB(2040, OpusAppVer.Opus71, 2040, OPUS.Main.OpusBuild.General)]
         public void Update2040() {
             // This adds a column only when it is missing, so the step can run again without
             // failing.
@@ -597,13 +595,13 @@ namespace OPUS.DataAccess {
             AddField("rptFDoctorCert", "IncapacityPeriodEnd");
         }
 
-        [OpusDB(2041, OpusAppVer.Opus71, 2041, OpusBuild.MaxValue)]
+        [OpusDB(2041, OpusAppVer.Opus71, 2041, OPUS.Main.OpusBuild.General)]
         public void Update2041() {
             DM.CreateSP("InsertRecord");
             DM.CreateSP("UpdateRecord");
         }
 
-        [OpusDB(2042, OpusAppVer.Opus71, 2042, OpusBuild.MaxValue)]
+        [OpusDB(2042, OpusAppVer.Opus71, 2042, OPUS.Main.OpusBuild.General)]
         public void Update2042() {
             // The narrower indexes are dropped before a composite index is created over the same
             // leading columns.
@@ -625,7 +623,7 @@ namespace OPUS.DataAccess {
         /// Unlike most steps, the attribute's last argument here is Build4 rather than MaxValue.
         /// Step 2045 repeats the same column check, so whichever step runs first adds the column.
         /// </summary>
-        [OpusDB(2043, OpusAppVer.Opus70, 2043, OpusBuild.Build4)]
+        [OpusDB(2043, OpusAppVer.Opus70, 2043, OPUS.Main.OpusBuild.General)]
         public void Update2043() {
             //Add NorwegianRegisteredCompany to BusinessActor table
             if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "NorwegianRegisteredCompany")) {
@@ -633,7 +631,7 @@ namespace OPUS.DataAccess {
             }
         }
 
-        [OpusDB(2044, OpusAppVer.Opus71, 2044, OpusBuild.MaxValue)]
+        [OpusDB(2044, OpusAppVer.Opus71, 2044, OPUS.Main.OpusBuild.General)]
         public void Update2044()
         {
             //Add new Settings value
@@ -641,7 +639,7 @@ namespace OPUS.DataAccess {
                                     (int)SettingType.OPUS7rpt1401TextDays, true);
         }
 
-        [OpusDB(2045, OpusAppVer.Opus71, 2045, OpusBuild.MaxValue)]
+        [OpusDB(2045, OpusAppVer.Opus71, 2045, OPUS.Main.OpusBuild.General)]
         public void Update2045() {
             //Add NorwegianRegisteredCompany to BusinessActor table
             if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "NorwegianRegisteredCompany")) {
@@ -655,39 +653,39 @@ namespace OPUS.DataAccess {
             DM.CreateSP("InsertBusiness");
         }
 
-        [OpusDB(2046, OpusAppVer.Opus71, 2046, OpusBuild.MaxValue)]
+        [OpusDB(2046, OpusAppVer.Opus71, 2046, OPUS.Main.OpusBuild.General)]
         public void Update2046()
         {
 
         }
 
-        [OpusDB(2047, OpusAppVer.Opus71, 2047, OpusBuild.MaxValue)]
+        [OpusDB(2047, OpusAppVer.Opus71, 2047, OPUS.Main.OpusBuild.General)]
         public void Update2047()
         {
 
         }
-        [OpusDB(2048, OpusAppVer.Opus71, 2048, OpusBuild.MaxValue)]
+        [OpusDB(2048, OpusAppVer.Opus71, 2048, OPUS.Main.OpusBuild.General)]
         public void Update2048()
         {
 
         }
-        [OpusDB(2049, OpusAppVer.Opus71, 2049, OpusBuild.MaxValue)]
+        [OpusDB(2049, OpusAppVer.Opus71, 2049, OPUS.Main.OpusBuild.General)]
         public void Update2049()
         {
 
         }
-        [OpusDB(2050, OpusAppVer.Opus71, 2050, OpusBuild.MaxValue)]
+        [OpusDB(2050, OpusAppVer.Opus71, 2050, OPUS.Main.OpusBuild.General)]
         public void Update2050()
         {
 
         }
-        [OpusDB(2051, OpusAppVer.Opus71, 2051, OpusBuild.MaxValue)]
+        [OpusDB(2051, OpusAppVer.Opus71, 2051, OPUS.Main.OpusBuild.General)]
         public void Update2051()
         {
 
         }
 
-        [OpusDB(2052, OpusAppVer.Opus71, 2052, OpusBuild.MaxValue)]
+        [OpusDB(2052, OpusAppVer.Opus71, 2052, OPUS.Main.OpusBuild.General)]
         public void Update2052() {
             
             //update StoredProcedures to i use BookingModelObject.Priority
@@ -704,39 +702,39 @@ namespace OPUS.DataAccess {
             DM.CreateSP("SelectBookingModelList");
         }
 
-        [OpusDB(2053, OpusAppVer.Opus71, 2053, OpusBuild.MaxValue)]
+        [OpusDB(2053, OpusAppVer.Opus71, 2053, OPUS.Main.OpusBuild.General)]
         public void Update2053()
         {
 
         }
 
-        [OpusDB(2054, OpusAppVer.Opus71, 2054, OpusBuild.MaxValue)]
+        [OpusDB(2054, OpusAppVer.Opus71, 2054, OPUS.Main.OpusBuild.General)]
         public void Update2054() {
         }
         
-        [OpusDB(2055, OpusAppVer.Opus71, 2055, OpusBuild.MaxValue)]
+        [OpusDB(2055, OpusAppVer.Opus71, 2055, OPUS.Main.OpusBuild.General)]
         public void Update2055() {
         }
 
-        [OpusDB(2056, OpusAppVer.Opus71, 2056, OpusBuild.MaxValue)]
+        [OpusDB(2056, OpusAppVer.Opus71, 2056, OPUS.Main.OpusBuild.General)]
         public void Update2056()
         {
 
         }
 
-        [OpusDB(2057, OpusAppVer.Opus71, 2057, OpusBuild.MaxValue)]
+        [OpusDB(2057, OpusAppVer.Opus71, 2057, OPUS.Main.OpusBuild.General)]
         public void Update2057()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"],
                                     Entity.UserMaintenance_CannotSellBooking.GetHashCode(), true);
         }
 
-        [OpusDB(2058, OpusAppVer.Opus71, 2058, OpusBuild.MaxValue)]
+        [OpusDB(2058, OpusAppVer.Opus71, 2058, OPUS.Main.OpusBuild.General)]
         public void Update2058()
         {
         }
 
-        [OpusDB(2059, OpusAppVer.Opus71, 2059, OpusBuild.MaxValue)]
+        [OpusDB(2059, OpusAppVer.Opus71, 2059, OPUS.Main.OpusBuild.General)]
         public void Update2059()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Journal", "PriceType")) {
@@ -744,12 +742,12 @@ namespace OPUS.DataAccess {
             }
         }
 
-        [OpusDB(2060, OpusAppVer.Opus71, 2060, OpusBuild.MaxValue)]
+        [OpusDB(2060, OpusAppVer.Opus71, 2060, OPUS.Main.OpusBuild.General)]
         public void Update2060()
         {
         }
 
-        [OpusDB(2061, OpusAppVer.Opus71, 2061, OpusBuild.MaxValue)]
+        [OpusDB(2061, OpusAppVer.Opus71, 2061, OPUS.Main.OpusBuild.General)]
         public void Update2061() {
             // Add new fields to BaseBookingObject table
             if (!DM.ObjectExist(ObjectType.Column, "BaseBookingObject", "DeletedByUser_ID")) {
@@ -768,40 +766,40 @@ namespace OPUS.DataAccess {
             DM.CreateSP("UpdateBooking");
         }
 
-        [OpusDB(2062, OpusAppVer.Opus70, 2062, OpusBuild.MaxValue)]
+        [OpusDB(2062, OpusAppVer.Opus70, 2062, OPUS.Main.OpusBuild.General)]
         public void Update2062() {
 
         }
 
-        [OpusDB(2063, OpusAppVer.Opus71, 2063, OpusBuild.MaxValue)]
+        [OpusDB(2063, OpusAppVer.Opus71, 2063, OPUS.Main.OpusBuild.General)]
         public void Update2063()
         {
         }
-        [OpusDB(2064, OpusAppVer.Opus71, 2064, OpusBuild.MaxValue)]
+        [OpusDB(2064, OpusAppVer.Opus71, 2064, OPUS.Main.OpusBuild.General)]
         public void Update2064()
         {
         }
-        [OpusDB(2065, OpusAppVer.Opus71, 2065, OpusBuild.MaxValue)]
+        [OpusDB(2065, OpusAppVer.Opus71, 2065, OPUS.Main.OpusBuild.General)]
         public void Update2065()
         {
         }
-        [OpusDB(2066, OpusAppVer.Opus71, 2066, OpusBuild.MaxValue)]
+        [OpusDB(2066, OpusAppVer.Opus71, 2066, OPUS.Main.OpusBuild.General)]
         public void Update2066()
         {
         }
-        [OpusDB(2067, OpusAppVer.Opus71, 2067, OpusBuild.MaxValue)]
+        [OpusDB(2067, OpusAppVer.Opus71, 2067, OPUS.Main.OpusBuild.General)]
         public void Update2067()
         {
         }
-        [OpusDB(2068, OpusAppVer.Opus71, 2068, OpusBuild.MaxValue)]
+        [OpusDB(2068, OpusAppVer.Opus71, 2068, OPUS.Main.OpusBuild.General)]
         public void Update2068()
         {
         }
-        [OpusDB(2069, OpusAppVer.Opus70, 2069, OpusBuild.MaxValue)]
+        [OpusDB(2069, OpusAppVer.Opus70, 2069, OPUS.Main.OpusBuild.General)]
         public void Update2069()
         {
         }
-        [OpusDB(2070, OpusAppVer.Opus71, 2070, OpusBuild.MaxValue)]
+        [OpusDB(2070, OpusAppVer.Opus71, 2070, OPUS.Main.OpusBuild.General)]
         public void Update2070()
         {
         }

@@ -13,7 +13,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added Entity PermissionEntity Opplastning (95) and Nedlastning (96)
         /// </summary>
-        [OpusDB(1317, OpusAppVer.Opus60, 1317, OpusBuild.All)]
+        [OpusDB(1317, OpusAppVer.Opus60, 1317, OPUS.Main.OpusBuild.General)]
         public void Update1317()
         {
             // The enum value cast to int is the PermissionEntity id whose predefined row is
@@ -25,7 +25,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Changed SFNo field width in Business Actor
         /// </summary>
-        [OpusDB(1318, OpusAppVer.Opus60, 1318, OpusBuild.OpusDentalDK)]
+        [OpusDB(1318, OpusAppVer.Opus60, 1318, OPUS.Main.OpusBuild.Denmark)]
         public void Update1318()
         {
             // Applies only to the OpusDentalDK build. The field becomes varchar of width 20.
@@ -35,7 +35,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SPs for TEmployee
         /// </summary>
-        [OpusDB(1319, OpusAppVer.Opus60, 1319, OpusBuild.All)]
+        [OpusDB(1319, OpusAppVer.Opus60, 1319, OPUS.Main.OpusBuild.General)]
         public void Update1319()
         {
             DM.CreateSP("SelectEmployeeByID");
@@ -46,7 +46,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added insert sp for material item
         /// </summary>
-        [OpusDB(1320, OpusAppVer.Opus60, 1320, OpusBuild.All)]
+        [OpusDB(1320, OpusAppVer.Opus60, 1320, OPUS.Main.OpusBuild.General)]
         public void Update1320()
         {
             DM.CreateSP("InsertMaterialItem");
@@ -55,7 +55,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added view for worker
         /// </summary>
-        [OpusDB(1321, OpusAppVer.Opus60, 1321, OpusBuild.All)]
+        [OpusDB(1321, OpusAppVer.Opus60, 1321, OPUS.Main.OpusBuild.General)]
         public void Update1321()
         {
             DM.CreateView("Worker");
@@ -64,7 +64,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Changed field NBProp en HealthProp to varchar (4000)
         /// </summary>
-        [OpusDB(1322, OpusAppVer.Opus60, 1322, OpusBuild.All)]
+        [OpusDB(1322, OpusAppVer.Opus60, 1322, OPUS.Main.OpusBuild.General)]
         public void Update1322()
         {
             // The field becomes varchar(4000). Existing values in PropNB are kept in the wider
@@ -74,7 +74,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added ViewPrices view
         /// </summary>
-        [OpusDB(1323, OpusAppVer.Opus60, 1323, OpusBuild.All)]
+        [OpusDB(1323, OpusAppVer.Opus60, 1323, OPUS.Main.OpusBuild.General)]
         public void Update1323()
         {
             DM.CreateView("ViewPrices");
@@ -83,7 +83,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// ADDED TreatmentView
         /// </summary>
-        [OpusDB(1324, OpusAppVer.Opus60, 1324, OpusBuild.All)]
+        [OpusDB(1324, OpusAppVer.Opus60, 1324, OPUS.Main.OpusBuild.General)]
         public void Update1324()
         {
             DM.CreateView("TreatmentView");
@@ -92,7 +92,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update PreFix for Setting ID 180
         /// </summary>
-        [OpusDB(1325, OpusAppVer.Opus60, 1325, OpusBuild.All)]
+        [OpusDB(1325, OpusAppVer.Opus60, 1325, OPUS.Main.OpusBuild.General)]
         public void Update1325()
         {
             // Settings 180 to 184 are each written in their own step, one id per step.
@@ -102,7 +102,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added Convert t6036JournalTakstid
         /// </summary>
-        [OpusDB(1326, OpusAppVer.Opus60, 1326, OpusBuild.All)]
+        [OpusDB(1326, OpusAppVer.Opus60, 1326, OPUS.Main.OpusBuild.General)]
         public void Update1326()
         {
             // Runs a data conversion against existing rows for all builds.
@@ -112,7 +112,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added WorkPeriod Get Sps
         /// </summary>
-        [OpusDB(1327, OpusAppVer.Opus60, 1327, OpusBuild.All)]
+        [OpusDB(1327, OpusAppVer.Opus60, 1327, OPUS.Main.OpusBuild.General)]
         public void Update1327()
         {
             DM.CreateSP("SelectWorkPeriodList");
@@ -122,7 +122,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SelectEmptyResource
         /// </summary>
-        [OpusDB(1328, OpusAppVer.Opus60, 1328, OpusBuild.All)]
+        [OpusDB(1328, OpusAppVer.Opus60, 1328, OPUS.Main.OpusBuild.General)]
         public void Update1328()
         {
             DM.CreateSP("SelectEmptyResource");
@@ -131,7 +131,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added new Journal and TrygdeTakster fields InsuranceSystem
         /// </summary>
-        [OpusDB(1329, OpusAppVer.Opus60, 1329, OpusBuild.All)]
+        [OpusDB(1329, OpusAppVer.Opus60, 1329, OPUS.Main.OpusBuild.General)]
         public void Update1329()
         {
             // Each field is created only when its column is missing. A database that already has
@@ -146,7 +146,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SelectRecordTextTables
         /// </summary>
-        [OpusDB(1330, OpusAppVer.Opus60, 1330, OpusBuild.All)]
+        [OpusDB(1330, OpusAppVer.Opus60, 1330, OPUS.Main.OpusBuild.General)]
         public void Update1330()
         {
             DM.CreateSP("SelectRecordTextTables");
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create View ViewBookingPeriod, SP SelectEmptyBlock, SP SelectEmptyEmployee, SP SelectEmptyResource
         /// </summary>
-        [OpusDB(1331, OpusAppVer.Opus60, 1331, OpusBuild.All)]
+        [OpusDB(1331, OpusAppVer.Opus60, 1331, OPUS.Main.OpusBuild.General)]
         public void Update1331()
         {
             // The view is created before the three procedures in this step.
@@ -169,7 +169,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SelectRecordTextTables
         /// </summary>
-        [OpusDB(1332, OpusAppVer.Opus60, 1332, OpusBuild.All)]
+        [OpusDB(1332, OpusAppVer.Opus60, 1332, OPUS.Main.OpusBuild.General)]
         public void Update1332()
         {
             // The same procedure is also created in steps 1330, 1359 and 1363.
@@ -179,7 +179,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added new PriceList field InsuranceSystem
         /// </summary>
-        [OpusDB(1333, OpusAppVer.Opus60, 1333, OpusBuild.All)]
+        [OpusDB(1333, OpusAppVer.Opus60, 1333, OPUS.Main.OpusBuild.General)]
         public void Update1333()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PriceList", "InsuranceSystem"))
@@ -189,7 +189,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This step does nothing. It only holds number 1334 in the sequence.
         /// </summary>
-        [OpusDB(1334, OpusAppVer.Opus60, 1334, OpusBuild.All)]
+        [OpusDB(1334, OpusAppVer.Opus60, 1334, OPUS.Main.OpusBuild.General)]
         public void Update1334()
         {
         }
@@ -197,7 +197,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update PreFix for Setting ID 181
         /// </summary>
-        [OpusDB(1335, OpusAppVer.Opus60, 1335, OpusBuild.All)]
+        [OpusDB(1335, OpusAppVer.Opus60, 1335, OPUS.Main.OpusBuild.General)]
         public void Update1335()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 181, true);
@@ -206,7 +206,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update PreFix for Setting ID 182
         /// </summary>
-        [OpusDB(1336, OpusAppVer.Opus60, 1336, OpusBuild.All)]
+        [OpusDB(1336, OpusAppVer.Opus60, 1336, OPUS.Main.OpusBuild.General)]
         public void Update1336()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 182, true);
@@ -215,7 +215,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update PreFix for Setting ID 183
         /// </summary>
-        [OpusDB(1337, OpusAppVer.Opus60, 1337, OpusBuild.All)]
+        [OpusDB(1337, OpusAppVer.Opus60, 1337, OPUS.Main.OpusBuild.General)]
         public void Update1337()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 183, true);
@@ -224,7 +224,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update PreFix for Setting ID 184
         /// </summary>
-        [OpusDB(1338, OpusAppVer.Opus60, 1338, OpusBuild.All)]
+        [OpusDB(1338, OpusAppVer.Opus60, 1338, OPUS.Main.OpusBuild.General)]
         public void Update1338()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 184, true);
@@ -233,7 +233,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added PermissionEntity TimeControl
         /// </summary>
-        [OpusDB(1339, OpusAppVer.Opus60, 1339, OpusBuild.All)]
+        [OpusDB(1339, OpusAppVer.Opus60, 1339, OPUS.Main.OpusBuild.General)]
         public void Update1339()
         {
             // Writes the predefined row for eTimeControl. Step 1366 writes it again together with
@@ -244,7 +244,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SelectEmptyEmployee
         /// </summary>
-        [OpusDB(1340, OpusAppVer.Opus60, 1340, OpusBuild.All)]
+        [OpusDB(1340, OpusAppVer.Opus60, 1340, OPUS.Main.OpusBuild.General)]
         public void Update1340()
         {
             DM.CreateSP("SelectEmptyEmployee");
@@ -253,7 +253,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SelectBookingByID and DeleteBooking
         /// </summary>
-        [OpusDB(1341, OpusAppVer.Opus60, 1341, OpusBuild.All)]
+        [OpusDB(1341, OpusAppVer.Opus60, 1341, OPUS.Main.OpusBuild.General)]
         public void Update1341()
         {
             DM.CreateSP("SelectBookingByID");
@@ -264,7 +264,7 @@ namespace OPUS.DataAccess
         /// Added ActivePrice Field in Price table
         /// Added SP_InsertPriceListView and SP_UpdatePriceListView
         /// </summary>
-        [OpusDB(1342, OpusAppVer.Opus60, 1342, OpusBuild.All)]
+        [OpusDB(1342, OpusAppVer.Opus60, 1342, OPUS.Main.OpusBuild.General)]
         public void Update1342()
         {
             // ActivePrice is created without an existence check. The procedures created after it
@@ -277,7 +277,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added PriceListWithPriceView, ViewPrices and SelectPriceListViewByPriceListID
         /// </summary>
-        [OpusDB(1343, OpusAppVer.Opus60, 1343, OpusBuild.All)]
+        [OpusDB(1343, OpusAppVer.Opus60, 1343, OPUS.Main.OpusBuild.General)]
         public void Update1343()
         {
             // The two views are created before the procedure that follows them.
@@ -289,7 +289,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added InsuranceSystem fields
         /// </summary>
-        [OpusDB(1344, OpusAppVer.Opus60, 1344, OpusBuild.All)]
+        [OpusDB(1344, OpusAppVer.Opus60, 1344, OPUS.Main.OpusBuild.General)]
         public void Update1344()
         {
             // Every field in this step is guarded the same way, so a partly applied run can be
@@ -442,7 +442,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added CreateNewPriceList Sp
         /// </summary>
-        [OpusDB(1345, OpusAppVer.Opus60, 1345, OpusBuild.All)]
+        [OpusDB(1345, OpusAppVer.Opus60, 1345, OPUS.Main.OpusBuild.General)]
         public void Update1345()
         {
             DM.CreateSP("CreateNewPriceList");
@@ -451,7 +451,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SelectNewCustomerNo sp
         /// </summary>
-        [OpusDB(1346, OpusAppVer.Opus60, 1346, OpusBuild.All)]
+        [OpusDB(1346, OpusAppVer.Opus60, 1346, OPUS.Main.OpusBuild.General)]
         public void Update1346()
         {
             DM.CreateSP("SelectNewCustomerNo");
@@ -460,7 +460,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added CreateNewPriceList sp
         /// </summary>
-        [OpusDB(1347, OpusAppVer.Opus60, 1347, OpusBuild.All)]
+        [OpusDB(1347, OpusAppVer.Opus60, 1347, OPUS.Main.OpusBuild.General)]
         public void Update1347()
         {
             // The same procedure is also created in step 1345.
@@ -470,7 +470,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SelectEmptyResource and SelectEmptyEmployee SPs
         /// </summary>
-        [OpusDB(1348, OpusAppVer.Opus60, 1348, OpusBuild.All)]
+        [OpusDB(1348, OpusAppVer.Opus60, 1348, OPUS.Main.OpusBuild.General)]
         public void Update1348()
         {
             DM.CreateSP("SelectEmptyResource");
@@ -480,7 +480,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added ScheduledTask and ScheduledTaskTrigger tables
         /// </summary>
-        [OpusDB(1349, OpusAppVer.Opus60, 1349, OpusBuild.All)]
+        [OpusDB(1349, OpusAppVer.Opus60, 1349, OPUS.Main.OpusBuild.General)]
         public void Update1349()
         {
             // For a table check, the table name is passed as both the table and the object name.
@@ -491,7 +491,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added InsertRecallSetting and UpdateRecallSetting SPs
         /// </summary>
-        [OpusDB(1350, OpusAppVer.Opus60, 1350, OpusBuild.All)]
+        [OpusDB(1350, OpusAppVer.Opus60, 1350, OPUS.Main.OpusBuild.General)]
         public void Update1350()
         {
             DM.CreateSP("InsertRecallSetting");
@@ -501,7 +501,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added TreatmentInsuranceView
         /// </summary>
-        [OpusDB(1351, OpusAppVer.Opus60, 1351, OpusBuild.All)]
+        [OpusDB(1351, OpusAppVer.Opus60, 1351, OPUS.Main.OpusBuild.General)]
         public void Update1351()
         {
             DM.CreateView("TreatmentInsuranceView");
@@ -510,7 +510,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added TJournal table
         /// </summary>
-        [OpusDB(1352, OpusAppVer.Opus60, 1352, OpusBuild.All)]
+        [OpusDB(1352, OpusAppVer.Opus60, 1352, OPUS.Main.OpusBuild.General)]
         public void Update1352()
         {
             if (!DM.ObjectExist(ObjectType.Table, "TJournal", "TJournal")) DM.CreateTable("TJournal");
@@ -519,7 +519,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SP_Update_PriceView
         /// </summary>
-        [OpusDB(1353, OpusAppVer.Opus60, 1353, OpusBuild.All)]
+        [OpusDB(1353, OpusAppVer.Opus60, 1353, OPUS.Main.OpusBuild.General)]
         public void Update1353()
         {
             // The same procedure is also created in step 1342.
@@ -529,7 +529,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added EUCertificateNo and PassportNo to Patient-Table
         /// </summary>
-        [OpusDB(1354, OpusAppVer.Opus60, 1354, OpusBuild.All)]
+        [OpusDB(1354, OpusAppVer.Opus60, 1354, OPUS.Main.OpusBuild.General)]
         public void Update1354()
         {
             //Create new field EUCertificateNo and PassportNo for Patient
@@ -541,7 +541,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create tables SeFKPatientActor, SeDentalCareContract, SeDentalCareContractDiagnosis, SeClaimMessage, SeClaimMessageTreatments
         /// </summary>
-        [OpusDB(1355, OpusAppVer.Opus60, 1355, OpusBuild.OpusDental)]
+        [OpusDB(1355, OpusAppVer.Opus60, 1355, OPUS.Main.OpusBuild.General)]
         public void Update1355()
         {
             // Unlike most steps, these tables are created with no existence check. The step
@@ -556,7 +556,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update ItemCode and TreatmentCode 103, 104 and 105
         /// </summary>
-        [OpusDB(1357, OpusAppVer.Opus60, 1357, OpusBuild.All)]
+        [OpusDB(1357, OpusAppVer.Opus60, 1357, OPUS.Main.OpusBuild.General)]
         public void Update1357()
         {
             // Each id 103 to 105 is written to both ItemCode and TreatmentCode, item before
@@ -572,7 +572,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create SeReferencePriceList table
         /// </summary>
-        [OpusDB(1358, OpusAppVer.Opus60, 1358, OpusBuild.OpusDental)]
+        [OpusDB(1358, OpusAppVer.Opus60, 1358, OPUS.Main.OpusBuild.General)]
         public void Update1358()
         {
             // Creation is skipped only when the SeReferencePriceListGUID column exists on that
@@ -583,7 +583,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Adds diagnosis code field to treatment table and also recput recordtext view and sp
         /// </summary>
-        [OpusDB(1359, OpusAppVer.Opus60, 1359, OpusBuild.All)]
+        [OpusDB(1359, OpusAppVer.Opus60, 1359, OPUS.Main.OpusBuild.General)]
         public void Update1359()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Treatment", "Insurance2_GUID")) DM.CreateField("Treatment", "Insurance2_GUID");
@@ -598,7 +598,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Alter BPatient and Patient view
         /// </summary>
-        [OpusDB(1360, OpusAppVer.Opus60, 1360, OpusBuild.All)]
+        [OpusDB(1360, OpusAppVer.Opus60, 1360, OPUS.Main.OpusBuild.General)]
         public void Update1360()
         {
             // BPatient is created before Patient.
@@ -609,7 +609,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added Certificate table
         /// </summary>
-        [OpusDB(1361, OpusAppVer.Opus60, 1361, OpusBuild.All)]
+        [OpusDB(1361, OpusAppVer.Opus60, 1361, OPUS.Main.OpusBuild.General)]
         public void Update1361()
         {
             // Created without an existence check.
@@ -619,7 +619,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SelectMainDataControlFiller sp.
         /// </summary>
-        [OpusDB(1362, OpusAppVer.Opus60, 1362, OpusBuild.All)]
+        [OpusDB(1362, OpusAppVer.Opus60, 1362, OPUS.Main.OpusBuild.General)]
         public void Update1362()
         {
             DM.CreateSP("SelectMainDataControlFiller");
@@ -628,7 +628,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SelectRecordTextTables
         /// </summary>
-        [OpusDB(1363, OpusAppVer.Opus60, 1363, OpusBuild.All)]
+        [OpusDB(1363, OpusAppVer.Opus60, 1363, OPUS.Main.OpusBuild.General)]
         public void Update1363()
         {
             DM.CreateSP("SelectRecordTextTables");
@@ -637,7 +637,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This step does nothing. It only holds number 1364 for the OpusDental build.
         /// </summary>
-        [OpusDB(1364, OpusAppVer.Opus60, 1364, OpusBuild.OpusDental)]
+        [OpusDB(1364, OpusAppVer.Opus60, 1364, OPUS.Main.OpusBuild.General)]
         public void Update1364()
         {
         }
@@ -645,7 +645,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update PermissionEntity TimeControl and Settings
         /// </summary>
-        [OpusDB(1366, OpusAppVer.Opus60, 1366, OpusBuild.All)]
+        [OpusDB(1366, OpusAppVer.Opus60, 1366, OPUS.Main.OpusBuild.General)]
         public void Update1366()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.eTimeControl, true);
@@ -655,7 +655,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added TreatmentInsuranceView2
         /// </summary>
-        [OpusDB(1367, OpusAppVer.Opus60, 1367, OpusBuild.All)]
+        [OpusDB(1367, OpusAppVer.Opus60, 1367, OPUS.Main.OpusBuild.General)]
         public void Update1367()
         {
             DM.CreateView("TreatmentInsuranceView2");
@@ -664,7 +664,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Compare old type with new type and updates the field if new type in not same as old type.
         /// </summary>
-        [OpusDB(1368, OpusAppVer.Opus60, 1368, OpusBuild.All)]
+        [OpusDB(1368, OpusAppVer.Opus60, 1368, OPUS.Main.OpusBuild.General)]
         public void Update1368()
         {
             // Reads the column's current SQL Server type code so it can be compared below. It does
@@ -682,7 +682,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create DeleteBooking
         /// </summary>
-        [OpusDB(1369, OpusAppVer.Opus60, 1369, OpusBuild.All)]
+        [OpusDB(1369, OpusAppVer.Opus60, 1369, OPUS.Main.OpusBuild.General)]
         public void Update1369()
         {
             // The same procedure is also created in step 1341.
@@ -692,7 +692,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Create UpdateEmployeeInt
         /// </summary>
-        [OpusDB(1370, OpusAppVer.Opus60, 1370, OpusBuild.OpusDentalNO)]
+        [OpusDB(1370, OpusAppVer.Opus60, 1370, OPUS.Main.OpusBuild.Norway)]
         public void Update1370()
         {
             // Applies only to the OpusDentalNO build.
@@ -702,7 +702,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update TreatmentInsuranceView and TreatmentInsuranceView2
         /// </summary>
-        [OpusDB(1372, OpusAppVer.Opus60, 1372, OpusBuild.All)]
+        [OpusDB(1372, OpusAppVer.Opus60, 1372, OPUS.Main.OpusBuild.General)]
         public void Update1372()
         {
             // Both insurance views are created again here, in the same order as steps 1351 and
@@ -714,7 +714,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added fields DiagnosisCode and ToothPosition to Journal
         /// </summary>
-        [OpusDB(1373, OpusAppVer.Opus60, 1373, OpusBuild.All)]
+        [OpusDB(1373, OpusAppVer.Opus60, 1373, OPUS.Main.OpusBuild.General)]
         public void Update1373()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Journal", "DiagnosisCode")) DM.CreateField("Journal", "DiagnosisCode");
@@ -724,7 +724,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added PersonalIdentityNumber field to User
         /// </summary>
-        [OpusDB(1374, OpusAppVer.Opus60, 1374, OpusBuild.All)]
+        [OpusDB(1374, OpusAppVer.Opus60, 1374, OPUS.Main.OpusBuild.General)]
         public void Update1374()
         {
             // The field is added only when User lacks it.
@@ -734,7 +734,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added SPs for TUser
         /// </summary>
-        [OpusDB(1375, OpusAppVer.Opus60, 1375, OpusBuild.All)]
+        [OpusDB(1375, OpusAppVer.Opus60, 1375, OPUS.Main.OpusBuild.General)]
         public void Update1375()
         {
             DM.CreateSP("SelectUserByID");
@@ -747,7 +747,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added field TechnicanAmount
         /// </summary>
-        [OpusDB(1376, OpusAppVer.Opus60, 1376, OpusBuild.All)]
+        [OpusDB(1376, OpusAppVer.Opus60, 1376, OPUS.Main.OpusBuild.General)]
         public void Update1376()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Journal", "TechnicanAmount")) DM.CreateField("Journal", "TechnicanAmount");
@@ -758,7 +758,7 @@ namespace OPUS.DataAccess
         /// Added fields Record_ID to table SeClaimMessageTreatments
         /// Opus DENTAL only
         /// </summary>
-        [OpusDB(1377, OpusAppVer.Opus60, 1377, OpusBuild.OpusDental)]
+        [OpusDB(1377, OpusAppVer.Opus60, 1377, OPUS.Main.OpusBuild.General)]
         public void Update1377()
         {
             // These SeClaimMessage fields exist only in the OpusDental build, like the table
@@ -777,7 +777,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Update PermissionEntity
         /// </summary>
-        [OpusDB(1380, OpusAppVer.Opus60, 1380, OpusBuild.All)]
+        [OpusDB(1380, OpusAppVer.Opus60, 1380, OPUS.Main.OpusBuild.General)]
         public void Update1380()
         {
             // Komponenten
@@ -801,7 +801,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Changed ClaimID width and added claim amount and submit result fields
         /// </summary>
-        [OpusDB(1381, OpusAppVer.Opus60, 1381, OpusBuild.OpusDental)]
+        [OpusDB(1381, OpusAppVer.Opus60, 1381, OPUS.Main.OpusBuild.General)]
         public void Update1381()
         {
             // Widens ClaimID to varchar(50) before the new claim fields are added. OpusDental
@@ -818,7 +818,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added Convert6360_RefHonToTechnicianAmount
         /// </summary>
-        [OpusDB(1383, OpusAppVer.Opus60, 1383, OpusBuild.OpusDental)]
+        [OpusDB(1383, OpusAppVer.Opus60, 1383, OPUS.Main.OpusBuild.General)]
         public void Update1383()
         {
             // Runs for the OpusDental build only. Step 1384 runs the matching conversion for
@@ -829,7 +829,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added Convert6361_RefHonToTechnicianAmount
         /// </summary>
-        [OpusDB(1384, OpusAppVer.Opus60, 1384, OpusBuild.OpusMedical)]
+        [OpusDB(1384, OpusAppVer.Opus60, 1384, OPUS.Main.OpusBuild.General)]
         public void Update1384()
         {
             // Runs for the OpusMedical build only. Step 1383 runs the matching conversion for
@@ -840,7 +840,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added PermissionEntity GDPR
         /// </summary>
-        [OpusDB(1386, OpusAppVer.Opus60, 1386, OpusBuild.All)]
+        [OpusDB(1386, OpusAppVer.Opus60, 1386, OPUS.Main.OpusBuild.General)]
         public void Update1386()
         {
             // Writes the eGDPR entity row. Step 1391 later deletes this same entity and its
@@ -851,7 +851,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Adds RequestID field
         /// </summary>
-        [OpusDB(1387, OpusAppVer.Opus60, 1387, OpusBuild.OpusDental)]
+        [OpusDB(1387, OpusAppVer.Opus60, 1387, OPUS.Main.OpusBuild.General)]
         public void Update1387()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "RequestID")) DM.CreateField("SeClaimMessage", "RequestID");
@@ -860,7 +860,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added table SeFKResponseMessage
         /// </summary>
-        [OpusDB(1389, OpusAppVer.Opus60, 1389, OpusBuild.OpusDental)]
+        [OpusDB(1389, OpusAppVer.Opus60, 1389, OPUS.Main.OpusBuild.General)]
         public void Update1389()
         {
             // Both arguments name the table, matching the table checks in steps 1349 and 1352.
@@ -870,7 +870,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Patient Card and Patient Documentation Archives are REMOVED from System
         /// </summary>
-        [OpusDB(1391, OpusAppVer.Opus60, 1391, OpusBuild.All)]
+        [OpusDB(1391, OpusAppVer.Opus60, 1391, OPUS.Main.OpusBuild.General)]
         public void Update1391()
         {
             // Remove Patient Card permissions
@@ -895,7 +895,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Adds Insurance3_GUID field and updates RecordTextView
         /// </summary>
-        [OpusDB(1392, OpusAppVer.Opus60, 1392, OpusBuild.All)]
+        [OpusDB(1392, OpusAppVer.Opus60, 1392, OPUS.Main.OpusBuild.General)]
         public void Update1392()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Treatment", "Insurance3_GUID")) DM.CreateField("Treatment", "Insurance3_GUID");
@@ -906,7 +906,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added PermissionEntity Opplastning (95) and Nedlastning (96)
         /// </summary>
-        [OpusDB(1393, OpusAppVer.Opus60, 1393, OpusBuild.All)]
+        [OpusDB(1393, OpusAppVer.Opus60, 1393, OPUS.Main.OpusBuild.General)]
         public void Update1393()
         {
             // Writes the same two predefined PermissionEntity rows as step 1317.

@@ -21,7 +21,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// In OPUS60, this update is renamed from DM52 to UPDATE1467.
     /// </summary>
-    [OpusDB(1467, OpusAppVer.Opus60, 1467, OpusBuild.ALLDM)]
+    [OpusDB(1467, OpusAppVer.Opus60, 1467, OPUS.Main.OpusBuild.General)]
     public void Update1467()
     {
       int gpErrorNumber=0;
@@ -72,7 +72,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Adds DBCulture to Application.
     /// </summary>
-    [OpusDB(1468, OpusAppVer.Opus60, 1468, OpusBuild.ALLDM)]
+    [OpusDB(1468, OpusAppVer.Opus60, 1468, OPUS.Main.OpusBuild.General)]
     public void Update1468()
     {
       int gpErrorNumber = 0;
@@ -94,7 +94,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Creates SaveApplication.
     /// </summary>
-    [OpusDB(1469, OpusAppVer.Opus60, 1469, OpusBuild.ALLDM)]
+    [OpusDB(1469, OpusAppVer.Opus60, 1469, OPUS.Main.OpusBuild.General)]
     public void Update1469()
     {
       DM.CreateSP("SaveApplication");
@@ -105,7 +105,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Creates the RecordTextView procedures.
     /// </summary>
-    [OpusDB(1470, OpusAppVer.Opus60, 1470, OpusBuild.ALLDM)]
+    [OpusDB(1470, OpusAppVer.Opus60, 1470, OPUS.Main.OpusBuild.General)]
     public void Update1470()
     {
       DM.CreateSP("UpdateRecordTextView");
@@ -117,7 +117,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Cancellation of material damping
     /// </summary>
-    [OpusDB(1471, OpusAppVer.Opus60, 1471, OpusBuild.SWEUS)]
+    [OpusDB(1471, OpusAppVer.Opus60, 1471, OPUS.Main.OpusBuild.Sweden)]
     public void Update1471()
     {
       // The comparison is strictly greater, so a database whose StartDBVer is exactly 60000 is
@@ -136,7 +136,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Creates SelectNewCustomerNo.
     /// </summary>
-    [OpusDB(1472, OpusAppVer.Opus60, 1472, OpusBuild.ALLDM)]
+    [OpusDB(1472, OpusAppVer.Opus60, 1472, OPUS.Main.OpusBuild.General)]
     public void Update1472()
     {
       DM.CreateSP("SelectNewCustomerNo");
@@ -147,7 +147,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Update till ny pricelist
     /// </summary>
-    [OpusDB(1473, OpusAppVer.Opus60, 1473, OpusBuild.ALLDM)]
+    [OpusDB(1473, OpusAppVer.Opus60, 1473, OPUS.Main.OpusBuild.General)]
     public void Update1473()
     {
       DM.CreateSP("CreateNewPriceList");
@@ -158,7 +158,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Cancellation of material damping
     /// </summary>
-    [OpusDB(1474, OpusAppVer.Opus60, 1474, OpusBuild.SHENZHEN)]
+    [OpusDB(1474, OpusAppVer.Opus60, 1474, OPUS.Main.OpusBuild.General)]
     public void Update1474()
     {
       // Same guard as Update1471, applied to the SHENZHEN build only.
@@ -175,7 +175,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Sets the insurance system for subscriptions after 2008-07-01.
     /// </summary>
-    [OpusDB(1476, OpusAppVer.Opus60, 1476, OpusBuild.ALLDM)]
+    [OpusDB(1476, OpusAppVer.Opus60, 1476, OPUS.Main.OpusBuild.General)]
     public void Update1476()
     {
       // The comparison is strict, so subscriptions dated exactly on the cut-off day keep their old
@@ -188,7 +188,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Updaterar magnetkortterminal 
     /// </summary>
-    [OpusDB(1477, OpusAppVer.Opus60, 1477, OpusBuild.ALLDM)]
+    [OpusDB(1477, OpusAppVer.Opus60, 1477, OPUS.Main.OpusBuild.General)]
     public void Update1477()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 102, true);
@@ -199,7 +199,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Adds DentalCareContractID to existing SeDentalCareContract. 
     /// </summary>
-    [OpusDB(1478, OpusAppVer.Opus60, 1478, OpusBuild.ALLDM)]
+    [OpusDB(1478, OpusAppVer.Opus60, 1478, OPUS.Main.OpusBuild.General)]
     public void Update1478()
     {
       // The column is altered only where it already exists.
@@ -214,7 +214,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Updaterar ett 60-system 
     /// </summary>
-    [OpusDB(1479, OpusAppVer.Opus60, 1479, OpusBuild.SINGAPORE)]
+    [OpusDB(1479, OpusAppVer.Opus60, 1479, OPUS.Main.OpusBuild.General)]
     public void Update1479()
     {
       DM.CreateSP("UpdateEmployeeInt");
@@ -226,7 +226,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Sätter rätt xraykod för oshkosh
     /// </summary>
-    [OpusDB(1480, OpusAppVer.Opus60, 1480, OpusBuild.OSHKOSH)]
+    [OpusDB(1480, OpusAppVer.Opus60, 1480, OPUS.Main.OpusBuild.General)]
     public void Update1480()
     {
       string mySQL = "";
@@ -243,7 +243,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Ändrar 'Expenses' från 256 till 192
     /// </summary>
-    [OpusDB(1482, OpusAppVer.Opus60, 1482, OpusBuild.ALLDM)]
+    [OpusDB(1482, OpusAppVer.Opus60, 1482, OPUS.Main.OpusBuild.General)]
     public void Update1482()
     {
       // Both the default and every stored Permission row for entity 98 are set. Any per-user value
@@ -259,7 +259,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Creates DeleteRecordTextView.
     /// </summary>
-    [OpusDB(1483, OpusAppVer.Opus60, 1483, OpusBuild.ALLDM)]
+    [OpusDB(1483, OpusAppVer.Opus60, 1483, OPUS.Main.OpusBuild.General)]
     public void Update1483()
     {
       DM.CreateSP("DeleteRecordTextView");
@@ -271,7 +271,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// No changes.
     /// </summary>
-    [OpusDB(1484, OpusAppVer.Opus60, 1484, OpusBuild.ALLDM)]
+    [OpusDB(1484, OpusAppVer.Opus60, 1484, OPUS.Main.OpusBuild.General)]
     public void Update1484()
     {
     }
@@ -281,7 +281,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Creates SelectEmptyResource.
     /// </summary>
-    [OpusDB(1485, OpusAppVer.Opus60, 1485, OpusBuild.ALLDM)]
+    [OpusDB(1485, OpusAppVer.Opus60, 1485, OPUS.Main.OpusBuild.General)]
     public void Update1485()
     {
       DM.CreateSP("SelectEmptyResource");
@@ -293,7 +293,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Adds ExternalXRayID to customers.
     /// </summary>
-    [OpusDB(1486, OpusAppVer.Opus60, 1486, OpusBuild.ALLDM)]
+    [OpusDB(1486, OpusAppVer.Opus60, 1486, OPUS.Main.OpusBuild.General)]
     public void Update1486()
     {
       if (!DM.ObjectExist(ObjectType.Column, "CustomerActor", "ExternalXRayID"))
@@ -314,7 +314,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Clears the card data in CAT.
     /// </summary>
-    [OpusDB(1487, OpusAppVer.Opus60, 1487, OpusBuild.ALLDM)]
+    [OpusDB(1487, OpusAppVer.Opus60, 1487, OPUS.Main.OpusBuild.General)]
     public void Update1487()
     {
       int gpErrorNumber = 0;
@@ -328,7 +328,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Removes duplicate recall settings per patient.
     /// </summary>
-    [OpusDB(1488, OpusAppVer.Opus60, 1488, OpusBuild.ALLDM)]
+    [OpusDB(1488, OpusAppVer.Opus60, 1488, OPUS.Main.OpusBuild.General)]
     public void Update1488()
     {
       int gpErrorNumber = 0;
@@ -380,7 +380,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Ändring till Audit-tabellen.
     /// </summary>
-    [OpusDB(1489, OpusAppVer.Opus60, 1489, OpusBuild.ALLDM)]
+    [OpusDB(1489, OpusAppVer.Opus60, 1489, OPUS.Main.OpusBuild.General)]
     public void Update1489()
     {
       // The table is created when missing so that the two updates below always have a target.
@@ -402,7 +402,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Ändringar i GhostBooking-tabellen
     /// </summary>
-    [OpusDB(1490, OpusAppVer.Opus60, 1490, OpusBuild.ALLDM)]
+    [OpusDB(1490, OpusAppVer.Opus60, 1490, OPUS.Main.OpusBuild.General)]
     public void Update1490()
     {
       DM.CreateSP("SelectGhostBookingByID");
@@ -413,7 +413,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Extends TKassen.PasDiagnose to 255 characters.
     /// </summary>
-    [OpusDB(1491, OpusAppVer.Opus60, 1491, OpusBuild.ALLDM)]
+    [OpusDB(1491, OpusAppVer.Opus60, 1491, OPUS.Main.OpusBuild.General)]
     public void Update1491()
     {
       DM.UpdateField("TKassen", "PasDiagnose", FieldType.opVarchar, 255, true);
@@ -424,7 +424,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Fixar ändringar i PayTerminal-tabellerna
     /// </summary>
-    [OpusDB(1492, OpusAppVer.Opus60, 1492, OpusBuild.ALLDM)]
+    [OpusDB(1492, OpusAppVer.Opus60, 1492, OPUS.Main.OpusBuild.General)]
     public void Update1492()
     {
       if (!DM.ObjectExist(ObjectType.Table, "PayTerminalPhysical", "PayTerminalPhysical"))
@@ -459,7 +459,7 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Adds DentalCareContractID to existing SeDentalCareContract. 
     /// </summary>
-    [OpusDB(1493, OpusAppVer.Opus60, 1493, OpusBuild.OSHKOSH)]
+    [OpusDB(1493, OpusAppVer.Opus60, 1493, OPUS.Main.OpusBuild.General)]
     public void Update1493()
     {
         // This runs without the existence check used in Update1478.
@@ -471,7 +471,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Ändrar priset på försäkring till 370 kr
       /// </summary>
-      [OpusDB(1494, OpusAppVer.Opus60, 1494, OpusBuild.SHENZHEN)]
+      [OpusDB(1494, OpusAppVer.Opus60, 1494, OPUS.Main.OpusBuild.General)]
       public void Update1494()
       {
           string mySQL = "";
@@ -488,7 +488,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// No changes.
       /// </summary>
-      [OpusDB(1495, OpusAppVer.Opus60, 1495, OpusBuild.ALLDM)]
+      [OpusDB(1495, OpusAppVer.Opus60, 1495, OPUS.Main.OpusBuild.General)]
       public void Update1495()
       {
       }
@@ -497,7 +497,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Updaterar databasen. 
       /// </summary>
-      [OpusDB(1496, OpusAppVer.Opus62, 1496, OpusBuild.OSHKOSH)]
+      [OpusDB(1496, OpusAppVer.Opus62, 1496, OPUS.Main.OpusBuild.General)]
       public void Update1496()
       {
           DM.CreateField("SeClaimMessage", "LateReason"); //OpusDB(6500)
@@ -530,7 +530,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Removes the old SeDentalCareContract procedures.
       /// </summary>
-      [OpusDB(1497,OpusAppVer.Opus62,1497,OpusBuild.OSHKOSH)]
+      [OpusDB(1497,OpusAppVer.Opus62,1497,OPUS.Main.OpusBuild.General)]
       public void Update1497()
       {
           // Each drop is guarded, so a rerun does not fail on a procedure that has already been
@@ -550,7 +550,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Converts announcement references to actor ids.
       /// </summary>
-      [OpusDB(1498,OpusAppVer.Opus62,1498,OpusBuild.ALLDM)]
+      [OpusDB(1498,OpusAppVer.Opus62,1498,OPUS.Main.OpusBuild.General)]
       public void Update1498()
       {
           // The column is created without an existence check, unlike most steps here.
@@ -570,7 +570,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Recreates the actor views and address procedures and updates zip codes.
       /// </summary>
-      [OpusDB(1499, OpusAppVer.Opus62, 1499, OpusBuild.ALLDM)]
+      [OpusDB(1499, OpusAppVer.Opus62, 1499, OPUS.Main.OpusBuild.General)]
       public void Update1499()
       {
           DM.CreateView("Customer");
@@ -592,7 +592,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Moves phone numbers to MainActor.
       /// </summary>
-      [OpusDB(1500, OpusAppVer.Opus62, 1500, OpusBuild.ALLDM)]
+      [OpusDB(1500, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General)]
       public void Update1500()
       {
           // new small columns in MainActor
@@ -715,7 +715,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Creates SelectHealthFullByPatientID.
       /// </summary>
-      [OpusDB(1501, OpusAppVer.Opus60, 1501, OpusBuild.ALLDM)]
+      [OpusDB(1501, OpusAppVer.Opus60, 1501, OPUS.Main.OpusBuild.General)]
       public void Update1501()
       {
           DM.CreateSP("SelectHealthFullByPatientID");
@@ -726,7 +726,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Updaterar tabeller och procedurer i 6500   
       /// </summary>
-      [OpusDB(1502, OpusAppVer.Opus62, 1502, OpusBuild.OSHKOSH)]
+      [OpusDB(1502, OpusAppVer.Opus62, 1502, OPUS.Main.OpusBuild.General)]
       public void Update1502()
       {
           // Guarded versions of columns that Update1496 creates unconditionally for the same
@@ -746,7 +746,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// No changes.
       /// </summary>
-      [OpusDB(1503, OpusAppVer.Opus60, 1503, OpusBuild.ALLDM)]
+      [OpusDB(1503, OpusAppVer.Opus60, 1503, OPUS.Main.OpusBuild.General)]
       public void Update1503()
       {
       }
@@ -755,7 +755,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Adds setting 214.
       /// </summary>
-      [OpusDB(1504, OpusAppVer.Opus62, 1504, OpusBuild.ALLDM)]
+      [OpusDB(1504, OpusAppVer.Opus62, 1504, OPUS.Main.OpusBuild.General)]
       public void Update1504()
       {
           DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 214, true);
@@ -766,7 +766,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Adds DeliveryMessageType to BookingObject.
       /// </summary>
-      [OpusDB(1505, OpusAppVer.Opus62, 1505, OpusBuild.ALLDM)]
+      [OpusDB(1505, OpusAppVer.Opus62, 1505, OPUS.Main.OpusBuild.General)]
       public void Update1505()
       {
           // The Booking view is recreated after the column is guaranteed to exist.
@@ -781,7 +781,7 @@ namespace OPUS.DataAccess
       /// <summary>
       /// Adds error columns to lnkBookingNotification.
       /// </summary>
-      [OpusDB(1506, OpusAppVer.Opus62, 1506, OpusBuild.ALLDM)]
+      [OpusDB(1506, OpusAppVer.Opus62, 1506, OPUS.Main.OpusBuild.General)]
       public void Update1506()
       {
           if (!DM.ObjectExist(ObjectType.Column, "lnkBookingNotification", "CallingCardError"))
@@ -804,7 +804,7 @@ namespace OPUS.DataAccess
       /// Adds settings 215 and 216 and MaterialText to Journal.
       /// </summary>
      
-      [OpusDB(1507, OpusAppVer.Opus62, 1507, OpusBuild.ALLDM)]
+      [OpusDB(1507, OpusAppVer.Opus62, 1507, OPUS.Main.OpusBuild.General)]
       public void Update1507()
       {
           DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 215, true);
@@ -819,7 +819,7 @@ namespace OPUS.DataAccess
       /// Adds columns to EmailSetting.
       /// </summary>
 
-      [OpusDB(1508, OpusAppVer.Opus62, 1508, OpusBuild.ALLDM)]
+      [OpusDB(1508, OpusAppVer.Opus62, 1508, OPUS.Main.OpusBuild.General)]
       public void Update1508()
       {
           if (!DM.ObjectExist(ObjectType.Column, "EmailSetting", "SenderEmail"))
@@ -845,7 +845,7 @@ namespace OPUS.DataAccess
       /// Adds setting 217.
       /// </summary>
 
-      [OpusDB(1509, OpusAppVer.Opus62, 1509, OpusBuild.ALLDM)]
+      [OpusDB(1509, OpusAppVer.Opus62, 1509, OPUS.Main.OpusBuild.General)]
       public void Update1509()
       {
           //SMS
@@ -858,7 +858,7 @@ namespace OPUS.DataAccess
       /// Adds permission entity 103.
       /// </summary>
 
-      [OpusDB(1510 , OpusAppVer.Opus62, 1510, OpusBuild.ALLDM)]
+      [OpusDB(1510 , OpusAppVer.Opus62, 1510, OPUS.Main.OpusBuild.General)]
       public void Update1510()
       {
           //SMS
@@ -871,7 +871,7 @@ namespace OPUS.DataAccess
       /// Adds permission entity 104.
       /// </summary>
 
-      [OpusDB(1511 , OpusAppVer.Opus62, 1511, OpusBuild.ALLDM)]
+      [OpusDB(1511 , OpusAppVer.Opus62, 1511, OPUS.Main.OpusBuild.General)]
       public void Update1511()
       {
           //SMS
@@ -884,7 +884,7 @@ namespace OPUS.DataAccess
       /// Creates SelectRecordTextTables.
       /// </summary>
 
-      [OpusDB(1512 , OpusAppVer.Opus62, 1512, OpusBuild.ALLDM)]
+      [OpusDB(1512 , OpusAppVer.Opus62, 1512, OPUS.Main.OpusBuild.General)]
       public void Update1512()
       {
           DM.CreateSP("SelectRecordTextTables");
@@ -896,7 +896,7 @@ namespace OPUS.DataAccess
       /// Adds ATB to CostEstimate.
       /// </summary>
 
-      [OpusDB(1513 , OpusAppVer.Opus62, 1513, OpusBuild.ALLDM)]
+      [OpusDB(1513 , OpusAppVer.Opus62, 1513, OPUS.Main.OpusBuild.General)]
       public void Update1513()
       {
           if (!DM.ObjectExist(ObjectType.Column, "CostEstimate", "ATB"))
@@ -909,7 +909,7 @@ namespace OPUS.DataAccess
       /// Turns on audit when setting 29 is 4 or 5.
       /// </summary>
 
-      [OpusDB(1514 , OpusAppVer.Opus62, 1514, OpusBuild.ALLDM)]
+      [OpusDB(1514 , OpusAppVer.Opus62, 1514, OPUS.Main.OpusBuild.General)]
       public void Update1514()
       {
           // If there is no Setting 29 row, the IN test is not true and Ini stays unchanged. If
@@ -924,7 +924,7 @@ namespace OPUS.DataAccess
       /// Adds cost estimate treatment codes and report text.
       /// </summary>
 
-      [OpusDB(1515, OpusAppVer.Opus62, 1515, OpusBuild.ALLDM)]
+      [OpusDB(1515, OpusAppVer.Opus62, 1515, OPUS.Main.OpusBuild.General)]
       public void Update1515()
       {
           // The foreign key is dropped before the predefined treatment codes 106 to 109 are
@@ -948,7 +948,7 @@ namespace OPUS.DataAccess
       /// No changes.
       /// </summary>
 
-      [OpusDB(1516, OpusAppVer.Opus60, 1516, OpusBuild.ALLDM)]
+      [OpusDB(1516, OpusAppVer.Opus60, 1516, OPUS.Main.OpusBuild.General)]
       public void Update1516()
       {
       }

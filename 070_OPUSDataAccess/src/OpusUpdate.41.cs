@@ -6,17 +6,15 @@ namespace OPUS.DataAccess
     /// <summary>
     /// Private database support class executes DDL updates.
     /// </summary>
-    class OpusUpdate
+    partial class OpusUpdate
     {
-        private IDM DM { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
         #region Updates
 
         /// <summary>
         /// Changed datatype of column RegDate in table CustomerHistory to datetime 
         /// </summary>
-        [OpusDB(2147, OpusAppVer.Opus71, 2147, OpusBuild.Live)]
+        [OpusDB(2147, OpusAppVer.Opus71, 2147, OPUS.Main.OpusBuild.General)]
         public void Update2147()
         {
             // SQL Server converts the existing values in place; if any stored value cannot become
@@ -27,7 +25,7 @@ namespace OPUS.DataAccess
         /// <summary>
         ///  Updated/created SP: SearchFreeWorkPeriodsBELSAVEL
         /// </summary>
-        [OpusDB(2148, OpusAppVer.Opus71, 2148, OpusBuild.Live)]
+        [OpusDB(2148, OpusAppVer.Opus71, 2148, OPUS.Main.OpusBuild.General)]
         public void Update2148()
         {
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
@@ -36,7 +34,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Updated/created SP: SearchFreeWorkPeriodsBELSAVEL
         /// </summary>
-        [OpusDB(2149, OpusAppVer.Opus71, 2149, OpusBuild.Live)]
+        [OpusDB(2149, OpusAppVer.Opus71, 2149, OPUS.Main.OpusBuild.General)]
         public void Update2149()
         {
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
@@ -44,17 +42,17 @@ namespace OPUS.DataAccess
 
 
 
-        [OpusDB(2150, OpusAppVer.Opus71, 2150, OpusBuild.Live)]
+        [OpusDB(2150, OpusAppVer.Opus71, 2150, OPUS.Main.OpusBuild.General)]
         public void Update2150()
         {
         }
 
-        [OpusDB(2151, OpusAppVer.Opus71, 2151, OpusBuild.Live)]
+        [OpusDB(2151, OpusAppVer.Opus71, 2151, OPUS.Main.OpusBuild.General)]
         public void Update2151()
         {
         }
 
-        [OpusDB(2152, OpusAppVer.Opus71, 2152, OpusBuild.Live)]
+        [OpusDB(2152, OpusAppVer.Opus71, 2152, OPUS.Main.OpusBuild.General)]
         public void Update2152()
         {
         }
@@ -62,13 +60,13 @@ namespace OPUS.DataAccess
         /// <summary>
         ///  Updated/created SP: SearchFreeWorkPeriodsBELSAVEL
         /// </summary>
-        [OpusDB(2153, OpusAppVer.Opus71, 2153, OpusBuild.Live)]
+        [OpusDB(2153, OpusAppVer.Opus71, 2153, OPUS.Main.OpusBuild.General)]
         public void Update2153()
         {
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB(2154, OpusAppVer.Opus71, 2154, OpusBuild.Live)]
+        [OpusDB(2154, OpusAppVer.Opus71, 2154, OPUS.Main.OpusBuild.General)]
         public void Update2154()
         {
         }
@@ -76,7 +74,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Permission entity BookingMessageForm added.
         /// </summary>
-        [OpusDB(2155, OpusAppVer.Opus71, 2155, OpusBuild.Live)]
+        [OpusDB(2155, OpusAppVer.Opus71, 2155, OPUS.Main.OpusBuild.General)]
         public void Update2155()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[PreDefinedTables.PermissionEntity], (int)Main.Entity.BookingMessageForm, true);
@@ -85,7 +83,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Added password settings and column FailedLogins in table ExternalUser.
         /// </summary>
-        [OpusDB(2156, OpusAppVer.Opus71, 2156, OpusBuild.Live)]
+        [OpusDB(2156, OpusAppVer.Opus71, 2156, OPUS.Main.OpusBuild.General)]
         public void Update2156()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[PreDefinedTables.Setting], (int)SettingID.ExtWebPasswordAge, true);
@@ -100,7 +98,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Permission entity PartnerChangeNoForm added.
         /// </summary>
-        [OpusDB(2157, OpusAppVer.Opus71, 2157, OpusBuild.Live)]
+        [OpusDB(2157, OpusAppVer.Opus71, 2157, OPUS.Main.OpusBuild.General)]
         public void Update2157()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[PreDefinedTables.PermissionEntity], (int)Main.Entity.PartnerChangeNoForm, true);
@@ -109,7 +107,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Changes in permission and permissionentity
         /// </summary>
-        [OpusDB(2158, OpusAppVer.Opus71, 2158, OpusBuild.Live)]
+        [OpusDB(2158, OpusAppVer.Opus71, 2158, OPUS.Main.OpusBuild.General)]
         public void Update2158()
         {
             // The entity group is registered first, then the entity with the same name.
@@ -121,7 +119,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// New parameters added for HTML used in WSPortal.
         /// </summary>
-        [OpusDB(2159, OpusAppVer.Opus71, 2159, OpusBuild.Live)]
+        [OpusDB(2159, OpusAppVer.Opus71, 2159, OPUS.Main.OpusBuild.General)]
         public void Update2159()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[PreDefinedTables.Setting], (int)SettingID.ExtWebConfirmEmailSubject, true);
@@ -155,7 +153,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Deletes inactive booking categories that are not in use.
         /// </summary>
-        [OpusDB(2160, OpusAppVer.Opus71, 2160, OpusBuild.Live)]
+        [OpusDB(2160, OpusAppVer.Opus71, 2160, OPUS.Main.OpusBuild.General)]
         public void Update2160()
         {
             StringBuilder sb = new StringBuilder();
@@ -173,7 +171,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Permissions for ProjectLight changed. ProjectLight form entity added. Removed retrive, change, remove from ProjectLight list
         /// </summary>
-        [OpusDB(2161, OpusAppVer.Opus71, 2161, OpusBuild.Live)]
+        [OpusDB(2161, OpusAppVer.Opus71, 2161, OPUS.Main.OpusBuild.General)]
         public void Update2161()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[PreDefinedTables.PermissionEntity], (int)Main.Entity.ProjectLightList, true);

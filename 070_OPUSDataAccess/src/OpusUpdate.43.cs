@@ -1,34 +1,21 @@
 using System;
 using System.Text;
 using System.Windows.Forms;
-using OPUS.DataAccess.EDI;
-using OPUS.UtilityFunctions;
-using OPUS.UtilityFunctions.XML;
-using OPUS.Main.Business;
-using OPUS.Main.CareModel;
-using OPUS.Main.DisplayObjects;
-using OPUS.Main.DisplayObjects.DataControllFillers;
-using OPUS.Main.EconomicClient;
-using OPUS.Main.Facade;
-using OPUS.Main.QueryParameter;
-using OPUS.Main.Forms;
 using ListValueType = OPUS.Main.Business.Common.ListValueType;
 using CValMisc = OPUS.Main.Business.CountyValues.Misc;
-using OPUS.Main.Communication;
-using OPUS.Main.DBEngine;
 using OPUS.Main;
 
 namespace OPUS.DataAccess
 {
     partial class OpusUpdate
     {
-        [OpusDB(2173, OpusAppVer.Opus71, 2173, OpusBuild.Normal)]
+        [OpusDB(2173, OpusAppVer.Opus71, 2173, OPUS.Main.OpusBuild.General)]
         public void Update2173()
         {
             DM.CreateSP(Procedures.SP_SelectApplication);
         }
 
-        [OpusDB(2174, OpusAppVer.Opus71, 2174, OpusBuild.Normal)]
+        [OpusDB(2174, OpusAppVer.Opus71, 2174, OPUS.Main.OpusBuild.General)]
         public void Update2174()
         {
             // Each column or table is added only when absent, so rerunning a step on a database
@@ -39,7 +26,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2175, OpusAppVer.Opus71, 2175, OpusBuild.Normal)]
+        [OpusDB(2175, OpusAppVer.Opus71, 2175, OPUS.Main.OpusBuild.General)]
         public void Update2175()
         {
             if (!DM.ObjectExist(ObjectType.Column, CustomerHistory.Name, "Active"))
@@ -49,7 +36,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB(2176, OpusAppVer.Opus71, 2176, OpusBuild.Normal)]
+        [OpusDB(2176, OpusAppVer.Opus71, 2176, OPUS.Main.OpusBuild.General)]
         public void Update2176()
         {
             // Each predefined setting is enabled by its code, as given in the call.
@@ -70,7 +57,7 @@ namespace OPUS.DataAccess
             DM.CreateSP(Procedures.SP_SelectUserByUsername);
         }
 
-        [OpusDB(2177, OpusAppVer.Opus71, 2177, OpusBuild.Normal)]
+        [OpusDB(2177, OpusAppVer.Opus71, 2177, OPUS.Main.OpusBuild.General)]
         public void Update2177()
         {
             if (!DM.ObjectExist(ObjectType.Column, Resource.Name, "Active"))
@@ -84,12 +71,12 @@ namespace OPUS.DataAccess
         /// This version number is kept with an empty body, so that the numbering sequence stays
         /// continuous.
         /// </summary>
-        [OpusDB(2178, OpusAppVer.Opus71, 2178, OpusBuild.Normal)]
+        [OpusDB(2178, OpusAppVer.Opus71, 2178, OPUS.Main.OpusBuild.General)]
         public void Update2178()
         {
         }
 
-        [OpusDB(2179, OpusAppVer.Opus71, 2179, OpusBuild.Normal)]
+        [OpusDB(2179, OpusAppVer.Opus71, 2179, OPUS.Main.OpusBuild.General)]
         public void Update2179()
         {
             if (!DM.ObjectExist(ObjectType.Table, EprescriptionNorway.Name, EprescriptionNorway.Name))
@@ -98,7 +85,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2180, OpusAppVer.Opus71, 2180, OpusBuild.Normal)]
+        [OpusDB(2180, OpusAppVer.Opus71, 2180, OPUS.Main.OpusBuild.General)]
         public void Update2180()
         {
             StringBuilder strSql = new StringBuilder();
@@ -121,7 +108,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(strSql.ToString());
         }
 
-        [OpusDB(2181, OpusAppVer.Opus71, 2181, OpusBuild.Normal)]
+        [OpusDB(2181, OpusAppVer.Opus71, 2181, OPUS.Main.OpusBuild.General)]
         public void Update2181()
         {
             // On a fresh table the whole definition is created. On an existing table only User_ID
@@ -156,32 +143,32 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2182, OpusAppVer.Opus71, 2182, OpusBuild.Normal)]
+        [OpusDB(2182, OpusAppVer.Opus71, 2182, OPUS.Main.OpusBuild.General)]
         public void Update2182()
         {
         }
 
 
-        [OpusDB(2183, OpusAppVer.Opus71, 2183, OpusBuild.Normal)]
+        [OpusDB(2183, OpusAppVer.Opus71, 2183, OPUS.Main.OpusBuild.General)]
         public void Update2183()
         {
         }
 
-        [OpusDB(2184, OpusAppVer.Opus71, 2184, OpusBuild.Normal)]
+        [OpusDB(2184, OpusAppVer.Opus71, 2184, OPUS.Main.OpusBuild.General)]
         public void Update2184()
         {
             if (!DM.ObjectExist(ObjectType.Column, PermissionHistory.Name, PermissionHistory.Fields.NewPermission))
                 DM.CreateField(PermissionHistory.Name, PermissionHistory.Fields.NewPermission);
         }
 
-        [OpusDB(2185, OpusAppVer.Opus71, 2185, OpusBuild.Normal)]
+        [OpusDB(2185, OpusAppVer.Opus71, 2185, OPUS.Main.OpusBuild.General)]
         public void Update2185()
         {
             if (!DM.ObjectExist(ObjectType.Column, "lnkTreatmentMakroTreatment", "Number"))
                 DM.CreateField("lnkTreatmentMakroTreatment", "Number");
         }
 
-        [OpusDB(2186, OpusAppVer.Opus71, 2186, OpusBuild.Normal)]
+        [OpusDB(2186, OpusAppVer.Opus71, 2186, OPUS.Main.OpusBuild.General)]
         public void Update2186()
         {
             if (!DM.ObjectExist(ObjectType.Column, CountyActor.Name, CountyActor.Fields.InvoiceExportID))
@@ -194,25 +181,25 @@ namespace OPUS.DataAccess
             DM.CreateSP(Procedures.SP_UpdateCustomer);
         }
 
-        [OpusDB(2187, OpusAppVer.Opus71, 2187, OpusBuild.Normal)]
+        [OpusDB(2187, OpusAppVer.Opus71, 2187, OPUS.Main.OpusBuild.General)]
         public void Update2187()
         {
             DM.CreateSP(Procedures.SP_SearchFreeWorkPeriodsBELSAVEL);
         }
 
 
-        [OpusDB(2188, OpusAppVer.Opus71, 2188, OpusBuild.Normal)]
+        [OpusDB(2188, OpusAppVer.Opus71, 2188, OPUS.Main.OpusBuild.General)]
         public void Update2188()
         {
         }
 
-        [OpusDB(2189, OpusAppVer.Opus71, 2189, OpusBuild.Normal)]
+        [OpusDB(2189, OpusAppVer.Opus71, 2189, OPUS.Main.OpusBuild.General)]
         public void Update2189()
         {
             DM.CreateSP(Procedures.SP_InsertRecord);
         }
 
-        [OpusDB(2190, OpusAppVer.Opus71, 2190, OpusBuild.Normal)]
+        [OpusDB(2190, OpusAppVer.Opus71, 2190, OPUS.Main.OpusBuild.General)]
         public void Update2190()
         {
             // The social insurance data is refreshed before the treatment remapping below. Each
@@ -234,18 +221,18 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(2191, OpusAppVer.Opus71, 2191, OpusBuild.Normal)]
+        [OpusDB(2191, OpusAppVer.Opus71, 2191, OPUS.Main.OpusBuild.General)]
         public void Update2191()
         {
         }
 
-        [OpusDB(2192, OpusAppVer.Opus71, 2192, OpusBuild.Normal)]
+        [OpusDB(2192, OpusAppVer.Opus71, 2192, OPUS.Main.OpusBuild.General)]
         public void Update2192()
         {
             DM.CreateSP(Procedures.SP_SelectRecordTextTables);
         }
 
-        [OpusDB(2193, OpusAppVer.Opus71, 2193, OpusBuild.Normal)]
+        [OpusDB(2193, OpusAppVer.Opus71, 2193, OPUS.Main.OpusBuild.General)]
         public void Update2193()
         {
             StringBuilder strSql = new StringBuilder();
@@ -258,17 +245,17 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(strSql.ToString());
         }
 
-        [OpusDB(2194, OpusAppVer.Opus71, 2194, OpusBuild.Normal)]
+        [OpusDB(2194, OpusAppVer.Opus71, 2194, OPUS.Main.OpusBuild.General)]
         public void Update2194()
         {
         }
 
-        [OpusDB(2195, OpusAppVer.Opus71, 2195, OpusBuild.Normal)]
+        [OpusDB(2195, OpusAppVer.Opus71, 2195, OPUS.Main.OpusBuild.General)]
         public void Update2195()
         {
         }
 
-        [OpusDB(2200, OpusAppVer.Opus71, 2200, OpusBuild.Normal)]
+        [OpusDB(2200, OpusAppVer.Opus71, 2200, OPUS.Main.OpusBuild.General)]
         public void Update2200()
         {
             if (!DM.ObjectExist(ObjectType.Column, lnkKlinikPasient.Name, "StatusFreeText"))
@@ -276,7 +263,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB(2203, OpusAppVer.Opus71, 2203, OpusBuild.Normal)]
+        [OpusDB(2203, OpusAppVer.Opus71, 2203, OPUS.Main.OpusBuild.General)]
         public void Update2203()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EconomySettingActor", "EKelaFee"))
@@ -289,24 +276,24 @@ namespace OPUS.DataAccess
             DM.CreateView(Business.Name);
         }
 
-        [OpusDB(2204, OpusAppVer.Opus71, 2204, OpusBuild.Normal)]
+        [OpusDB(2204, OpusAppVer.Opus71, 2204, OPUS.Main.OpusBuild.General)]
         public void Update2204()
         {
         }
 
-        [OpusDB(2205, OpusAppVer.Opus71, 2205, OpusBuild.Normal)]
+        [OpusDB(2205, OpusAppVer.Opus71, 2205, OPUS.Main.OpusBuild.General)]
         public void Update2205()
         {
             DM.CreateSP(Procedures.SP_SearchFreeWorkPeriods);
         }
 
 
-        [OpusDB(2206, OpusAppVer.Opus71, 2206, OpusBuild.Normal)]
+        [OpusDB(2206, OpusAppVer.Opus71, 2206, OPUS.Main.OpusBuild.General)]
         public void Update2206()
         {
         }
 
-        [OpusDB(2207, OpusAppVer.Opus71, 2207, OpusBuild.Normal)]
+        [OpusDB(2207, OpusAppVer.Opus71, 2207, OPUS.Main.OpusBuild.General)]
         public void Update2207()
         {
             var sb = new StringBuilder();
@@ -320,19 +307,19 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sb.ToString());
         }
 
-        [OpusDB(2208, OpusAppVer.Opus71, 2208, OpusBuild.Normal)]
+        [OpusDB(2208, OpusAppVer.Opus71, 2208, OPUS.Main.OpusBuild.General)]
         public void Update2208()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Setting.Name], (int)SettingCodes.DefaultLongCustomerFindup, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Setting.Name], (int)SettingCodes.LongCustomerFindup, true);
         }
 
-        [OpusDB(2209, OpusAppVer.Opus71, 2209, OpusBuild.Normal)]
+        [OpusDB(2209, OpusAppVer.Opus71, 2209, OPUS.Main.OpusBuild.General)]
         public void Update2209()
         {
         }
 
-        [OpusDB(2210, OpusAppVer.Opus71, 2210, OpusBuild.Normal)]
+        [OpusDB(2210, OpusAppVer.Opus71, 2210, OPUS.Main.OpusBuild.General)]
         public void Update2210()
         {
             // The new name is stored with the trailing space exactly as written, including that
@@ -340,7 +327,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET Name='Timebokstatistikk ' WHERE PermissionEntityID=141");
         }
 
-        [OpusDB(2211, OpusAppVer.Opus71, 2211, OpusBuild.Normal)]
+        [OpusDB(2211, OpusAppVer.Opus71, 2211, OPUS.Main.OpusBuild.General)]
         public void Update2211()
         {
             // Widening FileNo to nvarchar(20) NULL runs on every pass while the table exists, and
@@ -367,7 +354,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(2216, OpusAppVer.Opus71, 2216, OpusBuild.Normal)]
+        [OpusDB(2216, OpusAppVer.Opus71, 2216, OPUS.Main.OpusBuild.General)]
         public void Update2216()
         {
             if (!DM.ObjectExist(ObjectType.Table, XRaySettings.Name, XRaySettings.Name))
@@ -378,18 +365,18 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Setting.Name], (int)SettingCodes.XRaySettings_Header, true);
         }
 
-        [OpusDB(2217, OpusAppVer.Opus71, 2217, OpusBuild.Normal)]
+        [OpusDB(2217, OpusAppVer.Opus71, 2217, OPUS.Main.OpusBuild.General)]
         public void Update2217()
         {
             DM.CreateSP(Procedures.SP_InsertRecord);
         }
 
-        [OpusDB(2218, OpusAppVer.Opus71, 2218, OpusBuild.Normal)]
+        [OpusDB(2218, OpusAppVer.Opus71, 2218, OPUS.Main.OpusBuild.General)]
         public void Update2218()
         {
         }
 
-        [OpusDB(2219, OpusAppVer.Opus71, 2219, OpusBuild.Normal)]
+        [OpusDB(2219, OpusAppVer.Opus71, 2219, OPUS.Main.OpusBuild.General)]
         public void Update2219()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[PermissionEntity.Name], (int)Entity.Refusals, true);
@@ -426,23 +413,23 @@ namespace OPUS.DataAccess
             DM.CreateSP(Procedures.SP_SelectMainDataControlFiller);
         }
 
-        [OpusDB(2220, OpusAppVer.Opus71, 2220, OpusBuild.Normal)]
+        [OpusDB(2220, OpusAppVer.Opus71, 2220, OPUS.Main.OpusBuild.General)]
         public void Update2220()
         {
         }
 
-        [OpusDB(2221, OpusAppVer.Opus71, 2221, OpusBuild.Normal)]
+        [OpusDB(2221, OpusAppVer.Opus71, 2221, OPUS.Main.OpusBuild.General)]
         public void Update2221()
         {
         }
 
-        [OpusDB(2222, OpusAppVer.Opus71, 2222, OpusBuild.Normal)]
+        [OpusDB(2222, OpusAppVer.Opus71, 2222, OPUS.Main.OpusBuild.General)]
         public void Update2222()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[PermissionEntity.Name], (int)Entity.LocalCoveredAmount, true);
         }
 
-        [OpusDB(2223, OpusAppVer.Opus71, 2223, OpusBuild.Normal)]
+        [OpusDB(2223, OpusAppVer.Opus71, 2223, OPUS.Main.OpusBuild.General)]
         public void Update2223()
         {
             // The MsgId column must be added before the index on it is created.
@@ -478,7 +465,7 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB(2229, OpusAppVer.Opus71, 2229, OpusBuild.Normal)]
+        [OpusDB(2229, OpusAppVer.Opus71, 2229, OPUS.Main.OpusBuild.General)]
         public void Update2229()
         {
             if (!DM.ObjectExist(ObjectType.Column, CountyActor.Name, CountyActor.Fields.DemandSpecialCondition))
@@ -489,24 +476,24 @@ namespace OPUS.DataAccess
             DM.CreateSP(Procedures.SP_UpdateCustomer);
         }
 
-        [OpusDB(2230, OpusAppVer.Opus71, 2230, OpusBuild.Normal)]
+        [OpusDB(2230, OpusAppVer.Opus71, 2230, OPUS.Main.OpusBuild.General)]
         public void Update2230()
         {
         }
 
-        [OpusDB(2231, OpusAppVer.Opus71, 2231, OpusBuild.Normal)]
+        [OpusDB(2231, OpusAppVer.Opus71, 2231, OPUS.Main.OpusBuild.General)]
         public void Update2231()
         {
         }
 
-        [OpusDB(2232, OpusAppVer.Opus71, 2232, OpusBuild.Normal)]
+        [OpusDB(2232, OpusAppVer.Opus71, 2232, OPUS.Main.OpusBuild.General)]
         public void Update2232()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Setting.Name], (int)SettingCodes.OPUSIntegration, true);
         }
 
 
-        [OpusDB(2233, OpusAppVer.Opus71, 2233, OpusBuild.Normal)]
+        [OpusDB(2233, OpusAppVer.Opus71, 2233, OPUS.Main.OpusBuild.General)]
         public void Update2233()
         {
             // The index names list the key columns, and creation is skipped when an index of that
@@ -520,23 +507,23 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB(2234, OpusAppVer.Opus71, 2234, OpusBuild.Normal)]
+        [OpusDB(2234, OpusAppVer.Opus71, 2234, OPUS.Main.OpusBuild.General)]
         public void Update2234()
         {
         }
 
-        [OpusDB(2235, OpusAppVer.Opus71, 2235, OpusBuild.Normal)]
+        [OpusDB(2235, OpusAppVer.Opus71, 2235, OPUS.Main.OpusBuild.General)]
         public void Update2235()
         {
         }
 
 
-        [OpusDB(2240, OpusAppVer.Opus71, 2240, OpusBuild.Normal)]
+        [OpusDB(2240, OpusAppVer.Opus71, 2240, OPUS.Main.OpusBuild.General)]
         public void Update2240()
         {
         }
 
-        [OpusDB(2241, OpusAppVer.Opus71, 2241, OpusBuild.Normal)]
+        [OpusDB(2241, OpusAppVer.Opus71, 2241, OPUS.Main.OpusBuild.General)]
         public void Update2241()
         {
             // The procedure is recreated here alongside the new timestamp indexes. Steps 2187 and
@@ -551,12 +538,12 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(2242, OpusAppVer.Opus71, 2242, OpusBuild.Normal)]
+        [OpusDB(2242, OpusAppVer.Opus71, 2242, OPUS.Main.OpusBuild.General)]
         public void Update2242()
         {
         }
 
-        [OpusDB(2243, OpusAppVer.Opus71, 2243, OpusBuild.Normal)]
+        [OpusDB(2243, OpusAppVer.Opus71, 2243, OPUS.Main.OpusBuild.General)]
         public void Update2243()
         {
             // Unlike step 2180, neither insert has an existence guard. Running this step again
@@ -607,12 +594,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(strSql.ToString());
         }
 
-        [OpusDB(2244, OpusAppVer.Opus71, 2244, OpusBuild.Normal)]
+        [OpusDB(2244, OpusAppVer.Opus71, 2244, OPUS.Main.OpusBuild.General)]
         public void Update2244()
         {
         }
 
-        [OpusDB(2245, OpusAppVer.Opus71, 2245, OpusBuild.Normal)]
+        [OpusDB(2245, OpusAppVer.Opus71, 2245, OPUS.Main.OpusBuild.General)]
         public void Update2245()
         {
             // This renames the service inserted in step 2243 by its fixed GUID. If that row is
@@ -620,32 +607,32 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE ExternalService SET ServiceName = 'Avvikelser', Description = 'Avvikelser Webservice' WHERE  ExternalServiceGUID = '90443717-D781-4E47-BE0C-BA77F8E0A547'".ToString());
         }
 
-        [OpusDB(2246, OpusAppVer.Opus71, 2246, OpusBuild.Normal)]
+        [OpusDB(2246, OpusAppVer.Opus71, 2246, OPUS.Main.OpusBuild.General)]
         public void Update2246()
         {
         }
 
 
-        [OpusDB(2247, OpusAppVer.Opus71, 2247, OpusBuild.Normal)]
+        [OpusDB(2247, OpusAppVer.Opus71, 2247, OPUS.Main.OpusBuild.General)]
         public void Update2247()
         {
         }
 
 
-        [OpusDB(2248, OpusAppVer.Opus71, 2248, OpusBuild.Normal)]
+        [OpusDB(2248, OpusAppVer.Opus71, 2248, OPUS.Main.OpusBuild.General)]
         public void Update2248()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[PermissionEntity.Name], (int)Entity.CalendarAdvancedRights, true);
         }
 
 
-        [OpusDB(2253, OpusAppVer.Opus71, 2253, OpusBuild.Normal)]
+        [OpusDB(2253, OpusAppVer.Opus71, 2253, OPUS.Main.OpusBuild.General)]
         public void Update2253()
         {
         }
 
 
-        [OpusDB(2254, OpusAppVer.Opus71, 2254, OpusBuild.Normal)]
+        [OpusDB(2254, OpusAppVer.Opus71, 2254, OPUS.Main.OpusBuild.General)]
         public void Update2254()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EconomySettingActor", "UseAdminFee"))
@@ -665,64 +652,64 @@ namespace OPUS.DataAccess
             DM.CreateSP(Procedures.SP_UpdateEnterprise);
         }
 
-        [OpusDB(2255, OpusAppVer.Opus71, 2255, OpusBuild.Normal)]
+        [OpusDB(2255, OpusAppVer.Opus71, 2255, OPUS.Main.OpusBuild.General)]
         public void Update2255()
         {
         }
 
-        [OpusDB(2256, OpusAppVer.Opus71, 2256, OpusBuild.Normal)]
+        [OpusDB(2256, OpusAppVer.Opus71, 2256, OPUS.Main.OpusBuild.General)]
         public void Update2256()
         {
         }
 
-        [OpusDB(2257, OpusAppVer.Opus71, 2257, OpusBuild.Normal)]
+        [OpusDB(2257, OpusAppVer.Opus71, 2257, OPUS.Main.OpusBuild.General)]
         public void Update2257()
         {
         }
 
-        [OpusDB(2258, OpusAppVer.Opus71, 2258, OpusBuild.Normal)]
+        [OpusDB(2258, OpusAppVer.Opus71, 2258, OPUS.Main.OpusBuild.General)]
         public void Update2258()
         {
         }
 
-        [OpusDB(2259, OpusAppVer.Opus71, 2259, OpusBuild.Normal)]
+        [OpusDB(2259, OpusAppVer.Opus71, 2259, OPUS.Main.OpusBuild.General)]
         public void Update2259()
         {
             if (!DM.ObjectExist(ObjectType.Index, "Journal", "INC_IX_Journal_PID_RID_ID_Skjult_Kode_Status_InsuranceSystem_Fordeling_TVRID_7"))
                 DM.CreateIndex("Journal", "INC_IX_Journal_PID_RID_ID_Skjult_Kode_Status_InsuranceSystem_Fordeling_TVRID_7");
         }
 
-        [OpusDB(2269, OpusAppVer.Opus71, 2269, OpusBuild.Normal)]
+        [OpusDB(2269, OpusAppVer.Opus71, 2269, OPUS.Main.OpusBuild.General)]
         public void Update2269()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[PermissionEntity.Name], (int)Entity.HjemmesykepleienSut, true);
         }
 
-        [OpusDB(2270, OpusAppVer.Opus71, 2270, OpusBuild.Normal)]
+        [OpusDB(2270, OpusAppVer.Opus71, 2270, OPUS.Main.OpusBuild.General)]
         public void Update2270()
         {
             if (!DM.ObjectExist(ObjectType.Column, DeviationProp.Name, DeviationProp.Fields.PropText))
                 DM.CreateField(DeviationProp.Name, DeviationProp.Fields.PropText);
         }
 
-        [OpusDB(2271, OpusAppVer.Opus71, 2271, OpusBuild.Normal)]
+        [OpusDB(2271, OpusAppVer.Opus71, 2271, OPUS.Main.OpusBuild.General)]
         public void Update2271()
         {
         }
 
-        [OpusDB(2272, OpusAppVer.Opus71, 2272, OpusBuild.Normal)]
+        [OpusDB(2272, OpusAppVer.Opus71, 2272, OPUS.Main.OpusBuild.General)]
         public void Update2272()
         {
             if (!DM.ObjectExist(ObjectType.Column, Journal.Name, Journal.Fields.AlternativeId))
                 DM.CreateField(Journal.Name, Journal.Fields.AlternativeId);
         }
 
-        [OpusDB(2273, OpusAppVer.Opus71, 2273, OpusBuild.Normal)]
+        [OpusDB(2273, OpusAppVer.Opus71, 2273, OPUS.Main.OpusBuild.General)]
         public void Update2273()
         {
         }
 
-        [OpusDB(2279, OpusAppVer.Opus71, 2279, OpusBuild.Normal)]
+        [OpusDB(2279, OpusAppVer.Opus71, 2279, OPUS.Main.OpusBuild.General)]
         public void Update2279()
         {
             if (!DM.ObjectExist(ObjectType.Column, CountyActor.Name, CountyActor.Fields.CareModel))
@@ -734,14 +721,14 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB(2280, OpusAppVer.Opus71, 2280, OpusBuild.Normal)]
+        [OpusDB(2280, OpusAppVer.Opus71, 2280, OPUS.Main.OpusBuild.General)]
         public void Update2280()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Setting.Name], (int)SettingCodes.ResponsibleNurse_DSTol, true);
         }
         
 
-        [OpusDB(2281, OpusAppVer.Opus71, 2281, OpusBuild.Normal)]
+        [OpusDB(2281, OpusAppVer.Opus71, 2281, OPUS.Main.OpusBuild.General)]
         public void Update2281()
         {
             // The column is widened to nvarchar(4000) NULL only when it exists, since it is added
@@ -750,14 +737,14 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("Alter Table " + lnkKlinikPasient.Name + " Alter Column " + lnkKlinikPasient.Fields.StatusFreeText + " nvarchar(4000) NULL");
         }
 
-        [OpusDB(2282, OpusAppVer.Opus71, 2282, OpusBuild.Normal)]
+        [OpusDB(2282, OpusAppVer.Opus71, 2282, OPUS.Main.OpusBuild.General)]
         public void Update2282()
         {
             DM.CreateSP(Procedures.SP_SearchFreeWorkPeriodsBELSAVEL);
         }
 
 
-        [OpusDB(2283, OpusAppVer.Opus71, 2283, OpusBuild.Normal)]
+        [OpusDB(2283, OpusAppVer.Opus71, 2283, OPUS.Main.OpusBuild.General)]
         public void Update2283()
         {
            // This is a plain update by id 74, so if that entity row is missing, nothing changes.

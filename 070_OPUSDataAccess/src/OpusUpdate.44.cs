@@ -5,8 +5,6 @@ using System.Text;
 using System.Windows.Forms;
 using OPUS.BusinessLogic;
 using OPUS.Main;
-using OPUS.UtilityFunctions;
-using Finansportal;
 using Microsoft.SqlServer.Management.Smo;
 using Microsoft.SqlServer.Management.Common;
 
@@ -21,7 +19,7 @@ namespace OPUS.DataAccess
 
             #region Updates
 
-            [OpusDB((short)2284, OpusAppVer.Opus71, (short)2284, OpusBuild.All)]
+            [OpusDB((short)2284, OpusAppVer.Opus71, (short)2284, OPUS.Main.OpusBuild.General)]
             public void Update2284()
             {
                 // US #9087
@@ -31,7 +29,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2285, OpusAppVer.Opus71, (short)2285, OpusBuild.All)]
+            [OpusDB((short)2285, OpusAppVer.Opus71, (short)2285, OPUS.Main.OpusBuild.General)]
             public void Update2285()
             {
                 if (!DM.ObjectExist(ObjectType.Column, "InsuranceRatesNo", "repetisjoner_pa"))
@@ -51,17 +49,17 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("Update Treatment Set Insurance_Guid='{9939F20E-0027-4386-921F-AB46BAA391E1}' Where Insurance_Guid='{1F458CAB-45FD-4BFA-B90A-1C722ACB1F20}'");
             }
 
-            [OpusDB((short)2286, OpusAppVer.Opus71, (short)2286, OpusBuild.All)]
+            [OpusDB((short)2286, OpusAppVer.Opus71, (short)2286, OPUS.Main.OpusBuild.General)]
             public void Update2286()
             {
             }
 
-            [OpusDB((short)2287, OpusAppVer.Opus71, (short)2287, OpusBuild.All)]
+            [OpusDB((short)2287, OpusAppVer.Opus71, (short)2287, OPUS.Main.OpusBuild.General)]
             public void Update2287()
             {
             }
 
-            [OpusDB((short)2288, OpusAppVer.Opus71, (short)2288, OpusBuild.All)]
+            [OpusDB((short)2288, OpusAppVer.Opus71, (short)2288, OPUS.Main.OpusBuild.General)]
             public void Update2288()
             {
                 // US #9322
@@ -76,7 +74,7 @@ namespace OPUS.DataAccess
                 DM.CreateSP("UpdateBusiness");
             }
 
-            [OpusDB((short)2289, OpusAppVer.Opus71, (short)2289, OpusBuild.All)]
+            [OpusDB((short)2289, OpusAppVer.Opus71, (short)2289, OPUS.Main.OpusBuild.General)]
             public void Update2289()
             {
                 // US #9087
@@ -86,12 +84,12 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2290, OpusAppVer.Opus71, (short)2290, OpusBuild.All)]
+            [OpusDB((short)2290, OpusAppVer.Opus71, (short)2290, OPUS.Main.OpusBuild.General)]
             public void Update2290()
             {
             }
 
-            [OpusDB((short)2291, OpusAppVer.Opus71, (short)2291, OpusBuild.All)]
+            [OpusDB((short)2291, OpusAppVer.Opus71, (short)2291, OPUS.Main.OpusBuild.General)]
             public void Update2291()
             {
                 // US #9323
@@ -111,7 +109,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2292, OpusAppVer.Opus71, (short)2292, OpusBuild.All)]
+            [OpusDB((short)2292, OpusAppVer.Opus71, (short)2292, OPUS.Main.OpusBuild.General)]
             public void Update2292()
             {
                 // US #8956
@@ -126,7 +124,7 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET Description='Tilgang til å skrive en resept eller ikke.' WHERE PermissionEntityID=74");
             }
 
-            [OpusDB((short)2293, OpusAppVer.Opus71, (short)2293, OpusBuild.All)]
+            [OpusDB((short)2293, OpusAppVer.Opus71, (short)2293, OPUS.Main.OpusBuild.General)]
             public void Update2293()
             {
                 // US #8956
@@ -137,28 +135,28 @@ namespace OPUS.DataAccess
                     Entity.CanSignPrescriptionListProposals.GetHashCode()));
             }
 
-            [OpusDB((short)2294, OpusAppVer.Opus71, (short)2294, OpusBuild.All)]
+            [OpusDB((short)2294, OpusAppVer.Opus71, (short)2294, OPUS.Main.OpusBuild.General)]
             public void Update2294()
             {
             }
 
             // Hotfix
 
-            [OpusDB((short)2300, OpusAppVer.Opus71, (short)2300, OpusBuild.All)]
+            [OpusDB((short)2300, OpusAppVer.Opus71, (short)2300, OPUS.Main.OpusBuild.General)]
             public void Update2300()
             {
                 // US 10975: new split preddefval
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.PermissionToSeeMigratedData, true);
             }
 
-            [OpusDB((short)2301, OpusAppVer.Opus71, (short)2301, OpusBuild.All)]
+            [OpusDB((short)2301, OpusAppVer.Opus71, (short)2301, OPUS.Main.OpusBuild.General)]
             public void Update2301()
             {
                 // US 11216: new function
                 DM.CreateFunction("GetRefDateForHonRed");
             }
 
-            [OpusDB((short)2302, OpusAppVer.Opus71, (short)2302, OpusBuild.All)]
+            [OpusDB((short)2302, OpusAppVer.Opus71, (short)2302, OPUS.Main.OpusBuild.General)]
             public void Update2302()
             {
                 // US 10960: new/update views
@@ -167,21 +165,21 @@ namespace OPUS.DataAccess
                 DM.CreateView("TreatmentInsuranceView2");
             }
 
-            [OpusDB((short)2308, OpusAppVer.Opus71, (short)2308, OpusBuild.All)]
+            [OpusDB((short)2308, OpusAppVer.Opus71, (short)2308, OPUS.Main.OpusBuild.General)]
             public void Update2308()
             {
                 // US 11349 (force)
                 DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
             }
 
-            [OpusDB((short)2309, OpusAppVer.Opus71, (short)2309, OpusBuild.All)]
+            [OpusDB((short)2309, OpusAppVer.Opus71, (short)2309, OPUS.Main.OpusBuild.General)]
             public void Update2309()
             {
                 // US 11349 (force)
                 DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
             }
 
-            [OpusDB((short)2310, OpusAppVer.Opus71, (short)2310, OpusBuild.All)]
+            [OpusDB((short)2310, OpusAppVer.Opus71, (short)2310, OPUS.Main.OpusBuild.General)]
             public void Update2310()
             {
                 // US 11349 (force2)
@@ -190,7 +188,7 @@ namespace OPUS.DataAccess
 
             // New routine
 
-            [OpusDB((short)2315, OpusAppVer.Opus71, (short)2315, OpusBuild.All)]
+            [OpusDB((short)2315, OpusAppVer.Opus71, (short)2315, OPUS.Main.OpusBuild.General)]
             public void Update2315()
             {
                 // US 11362: new index
@@ -200,7 +198,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2316, OpusAppVer.Opus71, (short)2316, OpusBuild.All)]
+            [OpusDB((short)2316, OpusAppVer.Opus71, (short)2316, OPUS.Main.OpusBuild.General)]
             public void Update2316()
             {
                 // US 11362: new field
@@ -210,7 +208,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2317, OpusAppVer.Opus71, (short)2317, OpusBuild.All)]
+            [OpusDB((short)2317, OpusAppVer.Opus71, (short)2317, OPUS.Main.OpusBuild.General)]
             public void Update2317()
             {
                 // US 11332: remove index
@@ -233,14 +231,14 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2318, OpusAppVer.Opus71, (short)2318, OpusBuild.All)]
+            [OpusDB((short)2318, OpusAppVer.Opus71, (short)2318, OPUS.Main.OpusBuild.General)]
             public void Update2318()
             {
                 // US 9069: New permission for opening booking to it's full extent
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanOpenBookingToItsFullExtent.GetHashCode(), true);
             }
 
-            [OpusDB((short)2319, OpusAppVer.Opus71, (short)2319, OpusBuild.All)]
+            [OpusDB((short)2319, OpusAppVer.Opus71, (short)2319, OPUS.Main.OpusBuild.General)]
             public void Update2319()
             {
                 // US 11262: fill new school_id field
@@ -249,19 +247,19 @@ namespace OPUS.DataAccess
 
             #region ???
 
-            [OpusDB((short)2324, OpusAppVer.Opus71, (short)2324, OpusBuild.All)]
+            [OpusDB((short)2324, OpusAppVer.Opus71, (short)2324, OPUS.Main.OpusBuild.General)]
             public void Update2324()
             {
             }
 
             //Update Users Alpha
-            [OpusDB((short)2325, OpusAppVer.Opus71, (short)2325, OpusBuild.All)]
+            [OpusDB((short)2325, OpusAppVer.Opus71, (short)2325, OPUS.Main.OpusBuild.General)]
             public void Update2325()
             {
                 DM.CreateSP("SelectUserPermissionList");
             }
 
-            [OpusDB((short)2326, OpusAppVer.Opus71, (short)2326, OpusBuild.All)]
+            [OpusDB((short)2326, OpusAppVer.Opus71, (short)2326, OPUS.Main.OpusBuild.General)]
             public void Update2326()
             {
             }
@@ -269,17 +267,17 @@ namespace OPUS.DataAccess
             /// <summary>
             /// This edition-specific step does nothing, but its version number is still recorded.
             /// </summary>
-            [OpusDB((short)2327, OpusAppVer.Opus71, (short)2327, OpusBuild.Clinic)]
+            [OpusDB((short)2327, OpusAppVer.Opus71, (short)2327, OPUS.Main.OpusBuild.General)]
             public void Update2327()
             {
             }
 
-            [OpusDB((short)2328, OpusAppVer.Opus71, (short)2328, OpusBuild.All)]
+            [OpusDB((short)2328, OpusAppVer.Opus71, (short)2328, OPUS.Main.OpusBuild.General)]
             public void Update2328()
             {
             }
 
-            [OpusDB((short)2329, OpusAppVer.Opus71, (short)2329, OpusBuild.All)]
+            [OpusDB((short)2329, OpusAppVer.Opus71, (short)2329, OPUS.Main.OpusBuild.General)]
             public void Update2329()
             {
                 // US #9670
@@ -299,7 +297,7 @@ namespace OPUS.DataAccess
                 _objMSSQLDM.ExecuteSQL("UPDATE PermissionEntity SET AlternativeDescription = '" + strDescriptionNO + "' WHERE PermissionEntityID = 197");
             }
 
-            [OpusDB((short)2330, OpusAppVer.Opus71, (short)2330, OpusBuild.All)]
+            [OpusDB((short)2330, OpusAppVer.Opus71, (short)2330, OPUS.Main.OpusBuild.General)]
             public void Update2330()
             {
                 // US 12194
@@ -309,7 +307,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2331, OpusAppVer.Opus71, (short)2331, OpusBuild.All)]
+            [OpusDB((short)2331, OpusAppVer.Opus71, (short)2331, OPUS.Main.OpusBuild.General)]
             public void Update2331()
             {
                 // US 12122
@@ -337,7 +335,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2332, OpusAppVer.Opus71, (short)2332, OpusBuild.All)]
+            [OpusDB((short)2332, OpusAppVer.Opus71, (short)2332, OPUS.Main.OpusBuild.General)]
             public void Update2332()
             {
                 // US 12184
@@ -349,14 +347,14 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2337, OpusAppVer.Opus71, (short)2337, OpusBuild.All)]
+            [OpusDB((short)2337, OpusAppVer.Opus71, (short)2337, OPUS.Main.OpusBuild.General)]
             public void Update2337()
             {
                 // US #12170
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanAddDayRecordsAfterSummation.GetHashCode(), true);
             }
 
-            [OpusDB((short)2338, OpusAppVer.Opus71, (short)2338, OpusBuild.All)]
+            [OpusDB((short)2338, OpusAppVer.Opus71, (short)2338, OPUS.Main.OpusBuild.General)]
             public void Update2338()
             {
                 // The column is resized to VARCHAR(30) with no existence check, so this fails if
@@ -365,14 +363,14 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("ALTER TABLE [NoNAV0807] ALTER COLUMN [Field_1_3] VARCHAR (30);");
             }
 
-            [OpusDB((short)2339, OpusAppVer.Opus71, (short)2339, OpusBuild.All)]
+            [OpusDB((short)2339, OpusAppVer.Opus71, (short)2339, OPUS.Main.OpusBuild.General)]
             public void Update2339()
             {
                 // US #10621
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanSeeMedicationPrescriptionsOutsideClinic.GetHashCode(), true);
             }
 
-            [OpusDB((short)2340, OpusAppVer.Opus71, (short)2340, OpusBuild.All)]
+            [OpusDB((short)2340, OpusAppVer.Opus71, (short)2340, OPUS.Main.OpusBuild.General)]
             public void Update2340()
             {
                 // Rows are matched by name, so both the name and the rate change together. A row
@@ -380,7 +378,7 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("UPDATE VAT SET VATName = 'Moms 15', VATValue = 15 WHERE VATName = 'Moms 14';");
             }
 
-            [OpusDB((short)2341, OpusAppVer.Opus71, (short)2341, OpusBuild.All)]
+            [OpusDB((short)2341, OpusAppVer.Opus71, (short)2341, OPUS.Main.OpusBuild.General)]
             public void Update2341()
             {
                 // The filter needs all of these to hold: status 'U', EcoExport_ID still 0, Hon
@@ -389,23 +387,23 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL("UPDATE Journal SET EcoExport_ID = -1 WHERE Status = 'U' AND EcoExport_ID = 0 AND (Hon IS NULL OR Hon = 0) AND TechnicanAmount IS NOT NULL; ");
             }
 
-            [OpusDB((short)2342, OpusAppVer.Opus71, (short)2342, OpusBuild.Speciality)]
+            [OpusDB((short)2342, OpusAppVer.Opus71, (short)2342, OPUS.Main.OpusBuild.General)]
             public void Update2342()
             {
                 DM.CreateView("ExternalMessageRecipientView");
             }
 
-            [OpusDB((short)2346, OpusAppVer.Opus71, (short)2346, OpusBuild.All)]
+            [OpusDB((short)2346, OpusAppVer.Opus71, (short)2346, OPUS.Main.OpusBuild.General)]
             public void Update2346()
             {
             }
 
-            [OpusDB((short)2347, OpusAppVer.Opus71, (short)2347, OpusBuild.All)]
+            [OpusDB((short)2347, OpusAppVer.Opus71, (short)2347, OPUS.Main.OpusBuild.General)]
             public void Update2347()
             {
             }
 
-            [OpusDB((short)2348, OpusAppVer.Opus71, (short)2348, OpusBuild.All)]
+            [OpusDB((short)2348, OpusAppVer.Opus71, (short)2348, OPUS.Main.OpusBuild.General)]
             public void Update2348()
             {
                 // US #13621
@@ -417,14 +415,14 @@ namespace OPUS.DataAccess
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanSeeFullPicturePatientStaff.GetHashCode(), true);
             }
 
-            [OpusDB((short)2349, OpusAppVer.Opus71, (short)2349, OpusBuild.All)]
+            [OpusDB((short)2349, OpusAppVer.Opus71, (short)2349, OPUS.Main.OpusBuild.General)]
             public void Update2349()
             {
                 // US #13683
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.GeneralPageBELSAVEL.GetHashCode(), true);
             }
 
-            [OpusDB((short)2350, OpusAppVer.Opus71, (short)2350, OpusBuild.All)]
+            [OpusDB((short)2350, OpusAppVer.Opus71, (short)2350, OPUS.Main.OpusBuild.General)]
             public void Update2350()
             {
                 // US #13827
@@ -435,26 +433,26 @@ namespace OPUS.DataAccess
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 120, true);
             }
 
-            [OpusDB((short)2351, OpusAppVer.Opus71, (short)2351, OpusBuild.All)]
+            [OpusDB((short)2351, OpusAppVer.Opus71, (short)2351, OPUS.Main.OpusBuild.General)]
             public void Update2351()
             {
                 // US #14196
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.GeneralPageBELSAVEL.GetHashCode(), true);
             }
 
-            [OpusDB((short)2352, OpusAppVer.Opus71, (short)2352, OpusBuild.All)]
+            [OpusDB((short)2352, OpusAppVer.Opus71, (short)2352, OPUS.Main.OpusBuild.General)]
             public void Update2352()
             {
                 // US #14315
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.SaveFullDataForEClaim, true);
             }
 
-            [OpusDB((short)2353, OpusAppVer.Opus71, (short)2353, OpusBuild.Clinic)]
+            [OpusDB((short)2353, OpusAppVer.Opus71, (short)2353, OPUS.Main.OpusBuild.General)]
             public void Update2353()
             {
             }
 
-            [OpusDB((short)2354, OpusAppVer.Opus71, (short)2354, OpusBuild.All)]
+            [OpusDB((short)2354, OpusAppVer.Opus71, (short)2354, OPUS.Main.OpusBuild.General)]
             public void Update2354()
             {
                 // US #14081
@@ -467,17 +465,17 @@ namespace OPUS.DataAccess
                 DM.CreateSP("UpdateBusiness");
             }
 
-            [OpusDB((short)2355, OpusAppVer.Opus71, (short)2355, OpusBuild.Clinic)]
+            [OpusDB((short)2355, OpusAppVer.Opus71, (short)2355, OPUS.Main.OpusBuild.General)]
             public void Update2355()
             {
             }
 
-            [OpusDB((short)2356, OpusAppVer.Opus71, (short)2356, OpusBuild.Clinic)]
+            [OpusDB((short)2356, OpusAppVer.Opus71, (short)2356, OPUS.Main.OpusBuild.General)]
             public void Update2356()
             {
             }
 
-            [OpusDB((short)2357, OpusAppVer.Opus71, (short)2357, OpusBuild.Clinic)]
+            [OpusDB((short)2357, OpusAppVer.Opus71, (short)2357, OPUS.Main.OpusBuild.General)]
             public void Update2357()
             {
                 // US #12282
@@ -495,7 +493,7 @@ namespace OPUS.DataAccess
                 DM.CreateSP("SelectCustomer");
             }
 
-            [OpusDB((short)2358, OpusAppVer.Opus71, (short)2358, OpusBuild.Clinic)]
+            [OpusDB((short)2358, OpusAppVer.Opus71, (short)2358, OPUS.Main.OpusBuild.General)]
             public void Update2358()
             {
             }
@@ -503,12 +501,12 @@ namespace OPUS.DataAccess
 
             //new routine
 
-            [OpusDB((short)2359, OpusAppVer.Opus71, (short)2359, OpusBuild.All)]
+            [OpusDB((short)2359, OpusAppVer.Opus71, (short)2359, OPUS.Main.OpusBuild.General)]
             public void Update2359()
             {
             }
 
-            [OpusDB((short)2369, OpusAppVer.Opus71, (short)2369, OpusBuild.All)]
+            [OpusDB((short)2369, OpusAppVer.Opus71, (short)2369, OPUS.Main.OpusBuild.General)]
             public void Update2369()
             {
                 // US #14684
@@ -523,7 +521,7 @@ namespace OPUS.DataAccess
                 MSSQLDM.ExecuteSQL(strSQL);   
             }
 
-            [OpusDB((short)2370, OpusAppVer.Opus71, (short)2370, OpusBuild.All)]
+            [OpusDB((short)2370, OpusAppVer.Opus71, (short)2370, OPUS.Main.OpusBuild.General)]
             public void Update2370()
             {
                 //US #11111
@@ -564,7 +562,7 @@ namespace OPUS.DataAccess
 
 
 
-            [OpusDB((short)2371, OpusAppVer.Opus71, (short)2371, OpusBuild.All)]
+            [OpusDB((short)2371, OpusAppVer.Opus71, (short)2371, OPUS.Main.OpusBuild.General)]
             public void Update2371()
             {
                 // Only rows with ActorType = 1 are touched, so empty PersonalNo values on other
@@ -573,7 +571,7 @@ namespace OPUS.DataAccess
             }
 
 
-            [OpusDB((short)2372, OpusAppVer.Opus71, (short)2372, OpusBuild.All)]
+            [OpusDB((short)2372, OpusAppVer.Opus71, (short)2372, OPUS.Main.OpusBuild.General)]
             public void Update2372()
             {
                 // Fix(es) of changes.
@@ -582,7 +580,7 @@ namespace OPUS.DataAccess
 
 
 
-            [OpusDB((short)2378, OpusAppVer.Opus71, (short)2378, OpusBuild.Clinic)]
+            [OpusDB((short)2378, OpusAppVer.Opus71, (short)2378, OPUS.Main.OpusBuild.General)]
             public void Update2378()
             {
                 // US #13661
@@ -621,7 +619,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2379, OpusAppVer.Opus71, (short)2379, OpusBuild.All)]
+            [OpusDB((short)2379, OpusAppVer.Opus71, (short)2379, OPUS.Main.OpusBuild.General)]
             public void Update2379()
             {
                 // US #14626 - employee tab ePrescription info
@@ -644,20 +642,20 @@ namespace OPUS.DataAccess
                 DM.CreateSP("SelectEmployeeByID");
             }
 
-            [OpusDB((short)2380, OpusAppVer.Opus71, (short)2380, OpusBuild.All)]
+            [OpusDB((short)2380, OpusAppVer.Opus71, (short)2380, OPUS.Main.OpusBuild.General)]
             public void Update2380()
             {
                 // US #11359
                 DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.CanSeeTotalESAmounts.GetHashCode(), true);
             }
 
-            [OpusDB((short)2381, OpusAppVer.Opus71, (short)2381, OpusBuild.All)]
+            [OpusDB((short)2381, OpusAppVer.Opus71, (short)2381, OPUS.Main.OpusBuild.General)]
             public void Update2381()
             {
 
             }
 
-            [OpusDB((short)2387, OpusAppVer.Opus71, (short)2387, OpusBuild.All)]
+            [OpusDB((short)2387, OpusAppVer.Opus71, (short)2387, OPUS.Main.OpusBuild.General)]
             public void Update2387()
             {
                 // US #14627 
@@ -676,7 +674,7 @@ namespace OPUS.DataAccess
                 DM.CreateSP("SelectUserByID");
             }
 
-            [OpusDB((short)2388, OpusAppVer.Opus71, (short)2388, OpusBuild.All)]
+            [OpusDB((short)2388, OpusAppVer.Opus71, (short)2388, OPUS.Main.OpusBuild.General)]
             public void Update2388()
             {
                 // US #14635
@@ -694,7 +692,7 @@ namespace OPUS.DataAccess
                 DM.CreateSP("SelectEmployeeByID");
             }
 
-            [OpusDB((short)2389, OpusAppVer.Opus71, (short)2389, OpusBuild.All)]
+            [OpusDB((short)2389, OpusAppVer.Opus71, (short)2389, OPUS.Main.OpusBuild.General)]
             public void Update2389()
             {
                 // US #15711
@@ -708,17 +706,17 @@ namespace OPUS.DataAccess
                 DM.CreateSP("UpdateBusiness");
             }
 
-            [OpusDB((short)2390, OpusAppVer.Opus71, (short)2390, OpusBuild.All)]
+            [OpusDB((short)2390, OpusAppVer.Opus71, (short)2390, OPUS.Main.OpusBuild.General)]
             public void Update2390()
             {
             }
 
-            [OpusDB((short)2391, OpusAppVer.Opus71, (short)2391, OpusBuild.All)]
+            [OpusDB((short)2391, OpusAppVer.Opus71, (short)2391, OPUS.Main.OpusBuild.General)]
             public void Update2391()
             {
             }
 
-            [OpusDB((short)2392, OpusAppVer.Opus71, (short)2392, OpusBuild.All)]
+            [OpusDB((short)2392, OpusAppVer.Opus71, (short)2392, OPUS.Main.OpusBuild.General)]
             public void Update2392()
             {
 
@@ -727,7 +725,7 @@ namespace OPUS.DataAccess
             #endregion
             #region Fork
 
-            [OpusDB((short)2396, OpusAppVer.Opus71, (short)2396, OpusBuild.All)]
+            [OpusDB((short)2396, OpusAppVer.Opus71, (short)2396, OPUS.Main.OpusBuild.General)]
             public void Update2396()
             {
                 // US #14172
@@ -737,7 +735,7 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2397, OpusAppVer.Opus71, (short)2397, OpusBuild.All)]
+            [OpusDB((short)2397, OpusAppVer.Opus71, (short)2397, OPUS.Main.OpusBuild.General)]
             public void Update2397()
             {
                 // US #15751
@@ -746,7 +744,7 @@ namespace OPUS.DataAccess
                 DM.CreateSP("UpdateEmployee");
             }
 
-            [OpusDB((short)2398, OpusAppVer.Opus71, (short)2398, OpusBuild.All)]
+            [OpusDB((short)2398, OpusAppVer.Opus71, (short)2398, OPUS.Main.OpusBuild.General)]
             public void Update2398()
             {
                 //#15754
@@ -759,13 +757,13 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2399, OpusAppVer.Opus71, (short)2399, OpusBuild.All)]
+            [OpusDB((short)2399, OpusAppVer.Opus71, (short)2399, OPUS.Main.OpusBuild.General)]
             public void Update2399()
             {
             }
 
             // US #15761
-            [OpusDB((short)2400, OpusAppVer.Opus71, (short)2400, OpusBuild.All)]
+            [OpusDB((short)2400, OpusAppVer.Opus71, (short)2400, OPUS.Main.OpusBuild.General)]
             public void Update2400()
             {
                 DM.CreateSP("SelectMainDataControlFiller");
@@ -773,7 +771,7 @@ namespace OPUS.DataAccess
             }
 
             // US #15776
-            [OpusDB((short)2405, OpusAppVer.Opus71, (short)2405, OpusBuild.All)]
+            [OpusDB((short)2405, OpusAppVer.Opus71, (short)2405, OPUS.Main.OpusBuild.General)]
             public void Update2405()
             {
                 if (!DM.ObjectExist(ObjectType.Column, "ExportedInvoices", "CustomerPhoneMobile"))
@@ -790,40 +788,40 @@ namespace OPUS.DataAccess
                 }
             }
 
-            [OpusDB((short)2406, OpusAppVer.Opus71, (short)2406, OpusBuild.All)]
+            [OpusDB((short)2406, OpusAppVer.Opus71, (short)2406, OPUS.Main.OpusBuild.General)]
             public void Update2406()
             {
             }
 
-            [OpusDB((short)2407, OpusAppVer.Opus71, (short)2407, OpusBuild.All)]
+            [OpusDB((short)2407, OpusAppVer.Opus71, (short)2407, OPUS.Main.OpusBuild.General)]
             public void Update2407()
             {
             }
 
-            [OpusDB((short)2413, OpusAppVer.Opus71, (short)2413, OpusBuild.All)]
+            [OpusDB((short)2413, OpusAppVer.Opus71, (short)2413, OPUS.Main.OpusBuild.General)]
             public void Update2413()
             {
             }
 
-            [OpusDB((short)2414, OpusAppVer.Opus71, (short)2414, OpusBuild.All)]
+            [OpusDB((short)2414, OpusAppVer.Opus71, (short)2414, OPUS.Main.OpusBuild.General)]
             public void Update2414()
             {
             }
 
             // US #15364
-            [OpusDB((short)2415, OpusAppVer.Opus71, (short)2415, OpusBuild.All)]
+            [OpusDB((short)2415, OpusAppVer.Opus71, (short)2415, OPUS.Main.OpusBuild.General)]
             public void Update2415()
             {
                 DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
             }
 
-            [OpusDB((short)2416, OpusAppVer.Opus71, (short)2416, OpusBuild.All)]
+            [OpusDB((short)2416, OpusAppVer.Opus71, (short)2416, OPUS.Main.OpusBuild.General)]
             public void Update2416()
             {
             }
 
             // US #16027
-            [OpusDB((short)2417, OpusAppVer.Opus71, (short)2417, OpusBuild.All)]
+            [OpusDB((short)2417, OpusAppVer.Opus71, (short)2417, OPUS.Main.OpusBuild.General)]
             public void Update2417()
             {
                 if (DM.ObjectExist(ObjectType.Column, "Health", "Employee_ID"))
@@ -835,7 +833,7 @@ namespace OPUS.DataAccess
             }
 
             // US #16040
-            [OpusDB((short)2418, OpusAppVer.Opus71, (short)2418, OpusBuild.All)]
+            [OpusDB((short)2418, OpusAppVer.Opus71, (short)2418, OPUS.Main.OpusBuild.General)]
             public void Update2418()
             {
                 if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "KelaId"))
@@ -850,12 +848,12 @@ namespace OPUS.DataAccess
             #endregion
             #region ZetaUpdate
 
-            [OpusDB((short)2424, OpusAppVer.Opus71, (short)2424, OpusBuild.All)]
+            [OpusDB((short)2424, OpusAppVer.Opus71, (short)2424, OPUS.Main.OpusBuild.General)]
             public void Update2424()
             {
             }
 
-            [OpusDB((short)2425, OpusAppVer.Opus71, (short)2425, OpusBuild.All)]
+            [OpusDB((short)2425, OpusAppVer.Opus71, (short)2425, OPUS.Main.OpusBuild.General)]
             public void Update2425()
             {
             }

@@ -19,7 +19,7 @@ namespace OPUS.DataAccess
         /// version sequence unbroken, so the recorded database version can advance through that
         /// number with no schema change.
         /// </summary>
-        [OpusDB((short)2426, OpusAppVer.Opus71, (short)2426, OpusBuild.All)]
+        [OpusDB((short)2426, OpusAppVer.Opus71, (short)2426, OPUS.Main.OpusBuild.General)]
         public void Update2426()
         {
             // 24-06-22: Legge til ny helsefelt
@@ -42,17 +42,17 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateHealthProp");
         }
 
-        [OpusDB((short)2427, OpusAppVer.Opus71, (short)2427, OpusBuild.All)]
+        [OpusDB((short)2427, OpusAppVer.Opus71, (short)2427, OPUS.Main.OpusBuild.General)]
         public void Update2427()
         {
         }
 
-        [OpusDB((short)2428, OpusAppVer.Opus71, (short)2428, OpusBuild.All)]
+        [OpusDB((short)2428, OpusAppVer.Opus71, (short)2428, OPUS.Main.OpusBuild.General)]
         public void Update2428()
         {
         }
 
-        [OpusDB((short)2429, OpusAppVer.Opus71, (short)2429, OpusBuild.All)]
+        [OpusDB((short)2429, OpusAppVer.Opus71, (short)2429, OPUS.Main.OpusBuild.General)]
         public void Update2429()
         {
             // All four form columns on Utskrifter are added independently. A database that already
@@ -70,7 +70,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("Utskrifter", "FiAboutProhibitionOfRenewal");
         }
 
-        [OpusDB((short)2430, OpusAppVer.Opus71, (short)2430, OpusBuild.All)]
+        [OpusDB((short)2430, OpusAppVer.Opus71, (short)2430, OPUS.Main.OpusBuild.General)]
         public void Update2430()
         {
             // 28-07-22: Retter opp etter trygdedataendring
@@ -88,17 +88,17 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2431, OpusAppVer.Opus71, (short)2431, OpusBuild.All)]
+        [OpusDB((short)2431, OpusAppVer.Opus71, (short)2431, OPUS.Main.OpusBuild.General)]
         public void Update2431()
         {
         }
 
-        [OpusDB((short)2432, OpusAppVer.Opus71, (short)2432, OpusBuild.All)]
+        [OpusDB((short)2432, OpusAppVer.Opus71, (short)2432, OPUS.Main.OpusBuild.General)]
         public void Update2432()
         {
         }
 
-        [OpusDB((short)2433, OpusAppVer.Opus71, (short)2433, OpusBuild.All)]
+        [OpusDB((short)2433, OpusAppVer.Opus71, (short)2433, OPUS.Main.OpusBuild.General)]
         public void Update2433()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EmployeeActor", "IndependentPractitioner"))
@@ -116,19 +116,19 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2434, OpusAppVer.Opus71, (short)2434, OpusBuild.All)]
+        [OpusDB((short)2434, OpusAppVer.Opus71, (short)2434, OPUS.Main.OpusBuild.General)]
         public void Update2434()
         {
         }
 
-        [OpusDB((short)2435, OpusAppVer.Opus71, (short)2435, OpusBuild.All)]
+        [OpusDB((short)2435, OpusAppVer.Opus71, (short)2435, OPUS.Main.OpusBuild.General)]
         public void Update2435()
         {
             // 23-08-22
             DM.CreateSP("InsertRecord");
         }
 
-        [OpusDB((short)2440, OpusAppVer.Opus71, (short)2440, OpusBuild.All)]
+        [OpusDB((short)2440, OpusAppVer.Opus71, (short)2440, OPUS.Main.OpusBuild.General)]
         public void Update2440()
         {
             // 14-09-022: #11097L Setter til 2 for eksisterende databaser, da tilsvarer de synlig i Faktureringssjekken
@@ -156,7 +156,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2441, OpusAppVer.Opus71, (short)2441, OpusBuild.All)]
+        [OpusDB((short)2441, OpusAppVer.Opus71, (short)2441, OPUS.Main.OpusBuild.General)]
         public void Update2441()
         {
             // 04-10-22: #20022L Ny URL for eFaktura
@@ -170,7 +170,7 @@ namespace OPUS.DataAccess
                 "UPDATE ExternalService SET DefaultURL = 'https://s1.credicare.no/CCInvoiceSecureSer/US.USDF.WebAPIService.USDFService.svc', DefaultURLNHN = 'https://privilix.credicare.no/USDFWebServiceV2/US.USDF.WebAPIService.USDFService.svc' WHERE ExternalServiceGUID = '712F6397-C247-48EA-9AC3-74E2DD4888E8'");
         }
 
-        [OpusDB((short)2442, OpusAppVer.Opus71, (short)2442, OpusBuild.All)]
+        [OpusDB((short)2442, OpusAppVer.Opus71, (short)2442, OPUS.Main.OpusBuild.General)]
         public void Update2442()
         {
             // 25-10-022: Oppdaterer historikktabeller etter innstillingen Behandlingsbegrep (null = udefinert, 2 = Pasient, Alt annet => "Helsehjelp")
@@ -200,7 +200,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(SptUpdate1.ToString());
         }
 
-        [OpusDB((short)2443, OpusAppVer.Opus71, (short)2443, OpusBuild.All)]
+        [OpusDB((short)2443, OpusAppVer.Opus71, (short)2443, OPUS.Main.OpusBuild.General)]
         public void Update2443()
         {
             // 27-10-22: Guardian Access out of sync
@@ -212,7 +212,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("lnkPatientGuardian", "HasBeenSet");
         }
 
-        [OpusDB((short)2444, OpusAppVer.Opus71, (short)2444, OpusBuild.All)]
+        [OpusDB((short)2444, OpusAppVer.Opus71, (short)2444, OPUS.Main.OpusBuild.General)]
         public void Update2444()
         {
 
@@ -227,7 +227,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2445, OpusAppVer.Opus71, (short)2445, OpusBuild.All)]
+        [OpusDB((short)2445, OpusAppVer.Opus71, (short)2445, OPUS.Main.OpusBuild.General)]
         public void Update2445()
         {
 
@@ -249,14 +249,14 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2446, OpusAppVer.Opus71, (short)2446, OpusBuild.All)]
+        [OpusDB((short)2446, OpusAppVer.Opus71, (short)2446, OPUS.Main.OpusBuild.General)]
         public void Update2446()
         {
             // 12-11-2022: SearchFreeWorkPeriodsBELSAVEL
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB((short)2447, OpusAppVer.Opus71, (short)2447, OpusBuild.All)]
+        [OpusDB((short)2447, OpusAppVer.Opus71, (short)2447, OPUS.Main.OpusBuild.General)]
         public void Update2447()
         {
 
@@ -273,7 +273,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2453, OpusAppVer.Opus71, (short)2453, OpusBuild.All)]
+        [OpusDB((short)2453, OpusAppVer.Opus71, (short)2453, OPUS.Main.OpusBuild.General)]
         public void Update2453()
         {
 
@@ -288,7 +288,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2454, OpusAppVer.Opus71, (short)2454, OpusBuild.All)]
+        [OpusDB((short)2454, OpusAppVer.Opus71, (short)2454, OPUS.Main.OpusBuild.General)]
         public void Update2454()
         {
 
@@ -305,7 +305,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2455, OpusAppVer.Opus71, (short)2455, OpusBuild.All)]
+        [OpusDB((short)2455, OpusAppVer.Opus71, (short)2455, OPUS.Main.OpusBuild.General)]
         public void Update2455()
         {
 
@@ -314,12 +314,12 @@ namespace OPUS.DataAccess
                 DM.CreateField("TKassen", "Merknad");
         }
 
-        [OpusDB((short)2456, OpusAppVer.Opus71, (short)2456, OpusBuild.All)]
+        [OpusDB((short)2456, OpusAppVer.Opus71, (short)2456, OPUS.Main.OpusBuild.General)]
         public void Update2456()
         {
         }
 
-        [OpusDB((short)2457, OpusAppVer.Opus71, (short)2457, OpusBuild.All)]
+        [OpusDB((short)2457, OpusAppVer.Opus71, (short)2457, OPUS.Main.OpusBuild.General)]
         public void Update2457()
         {
             // The permission entity is written by its raw id, 206, rather than through a named
@@ -327,7 +327,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 206, true);
         }
 
-        [OpusDB((short)2460, OpusAppVer.Opus71, (short)2460, OpusBuild.All)]
+        [OpusDB((short)2460, OpusAppVer.Opus71, (short)2460, OPUS.Main.OpusBuild.General)]
         public void Update2460()
         {
             // 06-02-23: Mottaksmelding til foresatte
@@ -347,7 +347,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateGuardian");
         }
 
-        [OpusDB((short)2462, OpusAppVer.Opus71, (short)2462, OpusBuild.All)]
+        [OpusDB((short)2462, OpusAppVer.Opus71, (short)2462, OPUS.Main.OpusBuild.General)]
         public void Update2462()
         {
             // 16-02-23: PaymentreaderCheck
@@ -361,7 +361,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2463, OpusAppVer.Opus71, (short)2463, OpusBuild.All)]
+        [OpusDB((short)2463, OpusAppVer.Opus71, (short)2463, OPUS.Main.OpusBuild.General)]
         public void Update2463()
         {
             // 16-12-22: Regskjema
@@ -378,7 +378,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.RegformCheckReceptNotFoundColor, true);
         }
 
-        [OpusDB((short)2464, OpusAppVer.Opus71, (short)2464, OpusBuild.All)]
+        [OpusDB((short)2464, OpusAppVer.Opus71, (short)2464, OPUS.Main.OpusBuild.General)]
         public void Update2464()
         {
 
@@ -397,7 +397,7 @@ namespace OPUS.DataAccess
             S.SpecialFunctionUpdateNoBehForm();
         }
 
-        [OpusDB((short)2465, OpusAppVer.Opus71, (short)2465, OpusBuild.All)]
+        [OpusDB((short)2465, OpusAppVer.Opus71, (short)2465, OPUS.Main.OpusBuild.General)]
         public void Update2465()
         {
 
@@ -424,7 +424,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("Announcement", "Guardian2Address2");
         }
 
-        [OpusDB((short)2466, OpusAppVer.Opus71, (short)2466, OpusBuild.All)]
+        [OpusDB((short)2466, OpusAppVer.Opus71, (short)2466, OPUS.Main.OpusBuild.General)]
         public void Update2466()
         {
 
@@ -435,12 +435,12 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2467, OpusAppVer.Opus71, (short)2467, OpusBuild.All)]
+        [OpusDB((short)2467, OpusAppVer.Opus71, (short)2467, OPUS.Main.OpusBuild.General)]
         public void Update2467()
         {
         }
 
-        [OpusDB((short)2468, OpusAppVer.Opus71, (short)2468, OpusBuild.All)]
+        [OpusDB((short)2468, OpusAppVer.Opus71, (short)2468, OPUS.Main.OpusBuild.General)]
         public void Update2468()
         {
 
@@ -472,26 +472,26 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePreblock");
         }
 
-        [OpusDB((short)2469, OpusAppVer.Opus71, (short)2469, OpusBuild.All)]
+        [OpusDB((short)2469, OpusAppVer.Opus71, (short)2469, OPUS.Main.OpusBuild.General)]
         public void Update2469()
         {
             // 27-04-2023: autotime.30682 SearchFreeWorkPeriodsBELSAVEL utbedring
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB((short)2470, OpusAppVer.Opus71, (short)2470, OpusBuild.All)]
+        [OpusDB((short)2470, OpusAppVer.Opus71, (short)2470, OPUS.Main.OpusBuild.General)]
         public void Update2470()
         {
         }
 
-        [OpusDB((short)2471, OpusAppVer.Opus71, (short)2471, OpusBuild.All)]
+        [OpusDB((short)2471, OpusAppVer.Opus71, (short)2471, OPUS.Main.OpusBuild.General)]
         public void Update2471()
         {
             // 20-04-2023: BELSAVEL2 - Regskjema - GetRegSetting try catch
             DM.CreateSP("GetRegSetting");
         }
 
-        [OpusDB((short)2475, OpusAppVer.Opus71, (short)2475, OpusBuild.All)]
+        [OpusDB((short)2475, OpusAppVer.Opus71, (short)2475, OPUS.Main.OpusBuild.General)]
         public void Update2475()
         {
 
@@ -509,12 +509,12 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertPatientNo");
         }
 
-        [OpusDB((short)2476, OpusAppVer.Opus71, (short)2476, OpusBuild.Release4)]
+        [OpusDB((short)2476, OpusAppVer.Opus71, (short)2476, OPUS.Main.OpusBuild.General)]
         public void Update2476()
         {
         }
 
-        [OpusDB((short)2477, OpusAppVer.Opus71, (short)2477, OpusBuild.Release4)]
+        [OpusDB((short)2477, OpusAppVer.Opus71, (short)2477, OPUS.Main.OpusBuild.General)]
         public void Update2477()
         {
 
@@ -533,7 +533,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("AnnouncementArea", "LastNameStartsWithTo");
         }
 
-        [OpusDB((short)2478, OpusAppVer.Opus71, (short)2478, OpusBuild.Release4)]
+        [OpusDB((short)2478, OpusAppVer.Opus71, (short)2478, OPUS.Main.OpusBuild.General)]
         public void Update2478()
         {
 
@@ -551,7 +551,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePatientNo");
         }
 
-        [OpusDB((short)2479, OpusAppVer.Opus71, (short)2479, OpusBuild.Release4)]
+        [OpusDB((short)2479, OpusAppVer.Opus71, (short)2479, OPUS.Main.OpusBuild.General)]
         public void Update2479()
         {
 
@@ -561,12 +561,12 @@ namespace OPUS.DataAccess
                 DM.CreateTable("PRIVILIXService");
         }
 
-        [OpusDB((short)2481, OpusAppVer.Opus71, (short)2481, OpusBuild.All)]
+        [OpusDB((short)2481, OpusAppVer.Opus71, (short)2481, OPUS.Main.OpusBuild.General)]
         public void Update2481()
         {
         }
 
-        [OpusDB((short)2482, OpusAppVer.Opus71, (short)2482, OpusBuild.All)]
+        [OpusDB((short)2482, OpusAppVer.Opus71, (short)2482, OPUS.Main.OpusBuild.General)]
         public void Update2482()
         {
 
@@ -574,7 +574,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB((short)2483, OpusAppVer.Opus71, (short)2483, OpusBuild.Release32)]
+        [OpusDB((short)2483, OpusAppVer.Opus71, (short)2483, OPUS.Main.OpusBuild.General)]
         public void Update2483()
         {
 
@@ -597,7 +597,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2484, OpusAppVer.Opus71, (short)2484, OpusBuild.Release32)]
+        [OpusDB((short)2484, OpusAppVer.Opus71, (short)2484, OPUS.Main.OpusBuild.General)]
         public void Update2484()
         {
 
@@ -611,12 +611,12 @@ namespace OPUS.DataAccess
                 DM.CreateTable("JournalEArchiveFi");
         }
 
-        [OpusDB((short)2485, OpusAppVer.Opus71, (short)2485, OpusBuild.All)]
+        [OpusDB((short)2485, OpusAppVer.Opus71, (short)2485, OPUS.Main.OpusBuild.General)]
         public void Update2485()
         {
         }
 
-        [OpusDB((short)2486, OpusAppVer.Opus71, (short)2486, OpusBuild.All)]
+        [OpusDB((short)2486, OpusAppVer.Opus71, (short)2486, OPUS.Main.OpusBuild.General)]
         public void Update2486()
         {
             // 07-07-23: #24893L Faktureringsfeil 2203/2204 
@@ -630,7 +630,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE RegSetting SET SettingValue = 30 WHERE ISNUMERIC(SettingValue) = 0 AND Setting_ID = 296");
         }
 
-        [OpusDB((short)2487, OpusAppVer.Opus71, (short)2487, OpusBuild.Release4)]
+        [OpusDB((short)2487, OpusAppVer.Opus71, (short)2487, OPUS.Main.OpusBuild.General)]
         public void Update2487()
         {
 
@@ -647,7 +647,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB((short)2488, OpusAppVer.Opus71, (short)2488, OpusBuild.All)]
+        [OpusDB((short)2488, OpusAppVer.Opus71, (short)2488, OPUS.Main.OpusBuild.General)]
         public void Update2488()
         {
             
@@ -659,12 +659,12 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 402, true);
         }
 
-        [OpusDB((short)2489, OpusAppVer.Opus71, (short)2489, OpusBuild.All)]
+        [OpusDB((short)2489, OpusAppVer.Opus71, (short)2489, OPUS.Main.OpusBuild.General)]
         public void Update2489()
         {
         }
 
-        [OpusDB((short)2490, OpusAppVer.Opus71, (short)2490, OpusBuild.Release4)]
+        [OpusDB((short)2490, OpusAppVer.Opus71, (short)2490, OPUS.Main.OpusBuild.General)]
         public void Update2490()
         {
             /* 28-08-23: (#25992L) Ny dbg - kunne ikke gjennomføre PRIVILIX-import av en annotkontakt */
@@ -672,7 +672,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertPatientNo");
         }
 
-        [OpusDB((short)2491, OpusAppVer.Opus71, (short)2491, OpusBuild.Release4)]
+        [OpusDB((short)2491, OpusAppVer.Opus71, (short)2491, OPUS.Main.OpusBuild.General)]
         public void Update2491()
         {
 
@@ -778,7 +778,7 @@ namespace OPUS.DataAccess
         /// Setting DefaultValue to NULL for ids 162 and 163 is what lets them be hidden in the
         /// settings view. Running it again gives the same result.
         /// </summary>
-        [OpusDB((short)2492, OpusAppVer.Opus71, (short)2492, OpusBuild.All)]
+        [OpusDB((short)2492, OpusAppVer.Opus71, (short)2492, OPUS.Main.OpusBuild.General)]
         public void Update2492()
         {
             /* 25-09-23: (#26441L) Setter standardverdien til NULL for settingid 162 og 163, for å kunne skjule de i innstillingene */
@@ -786,7 +786,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE Setting SET DefaultValue = NULL WHERE SettingId IN (162, 163)");
         }
 
-        [OpusDB((short)2493, OpusAppVer.Opus71, (short)2493, OpusBuild.All)]
+        [OpusDB((short)2493, OpusAppVer.Opus71, (short)2493, OPUS.Main.OpusBuild.General)]
         public void Update2493()
         {
         }
@@ -795,7 +795,7 @@ namespace OPUS.DataAccess
         /// The version numbers jump from 2493 to 2500. Only the numbers present here are defined as
         /// steps in this region.
         /// </summary>
-        [OpusDB((short)2500, OpusAppVer.Opus71, (short)2500, OpusBuild.All)]
+        [OpusDB((short)2500, OpusAppVer.Opus71, (short)2500, OPUS.Main.OpusBuild.General)]
         public void Update2500()
         {
         }
@@ -804,7 +804,7 @@ namespace OPUS.DataAccess
         /// This step is limited to the Release32 build. It adds TreatmentPlanStatus to
         /// JournalEArchiveFi, the table created in Update2484.
         /// </summary>
-        [OpusDB((short)2501, OpusAppVer.Opus71, (short)2501, OpusBuild.Release32)]
+        [OpusDB((short)2501, OpusAppVer.Opus71, (short)2501, OPUS.Main.OpusBuild.General)]
         public void Update2501()
         {
 

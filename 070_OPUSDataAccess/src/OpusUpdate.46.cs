@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         // Opus & Webdoki 3.7.0
         /*********************************************************/
         #region Update version 3.7.0
-        [OpusDB(2502, OpusAppVer.Opus71, 2502, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2502, OpusAppVer.Opus71, 2502, OPUS.Main.OpusBuild.General)]
         public void Update2502()
         {
             // Set correct setting type
@@ -19,13 +19,13 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("DELETE FROM RegSetting WHERE Setting_ID = 388");
         }
 
-        [OpusUpdate.OpusDB(2507, OPUS.Main.OpusAppVer.Opus71, 2507, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2507, OpusAppVer.Opus71, 2507, OPUS.Main.OpusBuild.General)]
         public void Update2507()
         {
             // Empty for now...
         }
 
-        [OpusDB(2508, OpusAppVer.Opus71, 2508, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2508, OpusAppVer.Opus71, 2508, OPUS.Main.OpusBuild.General)]
         public void Update2508()
         {
             // Check if entry exists already
@@ -53,7 +53,7 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.Betaling, OPUS.Main.Material.PaymentLink);
         }
 
-        [OpusUpdate.OpusDB(2509, OPUS.Main.OpusAppVer.Opus71, 2509, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2509, OpusAppVer.Opus71, 2509, OPUS.Main.OpusBuild.General)]
         public void Update2509()
         {
             // PermissionEntity - Enable opus Dentist module for all
@@ -67,7 +67,7 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.JournalEArchiveFi, OPUS.Main.JournalEArchiveFi.Surface);
         }
 
-        [OpusUpdate.OpusDB(2511, OPUS.Main.OpusAppVer.Opus71, 2511, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2511, OpusAppVer.Opus71, 2511, OPUS.Main.OpusBuild.General)]
         public void Update2511()
         {
             // PermissionEntityGroup - New permission group: Maintenance
@@ -79,7 +79,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Main.Entity.UnlockJEFICustomer.GetHashCode(), true);
         }
 
-        [OpusDB(2512, OpusAppVer.Opus71, 2512, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2512, OpusAppVer.Opus71, 2512, OPUS.Main.OpusBuild.General)]
         public void Update2512()
         {
             // Add column
@@ -95,7 +95,7 @@ namespace OPUS.DataAccess
             DM.CreateSP(OPUS.Main.DBSP.UpdateEmployee);
         }
 
-        [OpusDB(2513, OpusAppVer.Opus71, 2513, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2513, OpusAppVer.Opus71, 2513, OPUS.Main.OpusBuild.General)]
         public void Update2513()
         {
             if (!DM.ObjectExist(ObjectType.Column, ObjectTable.AnnouncementArea, OPUS.Main.AnnouncementArea.Description, true, false))
@@ -111,7 +111,7 @@ namespace OPUS.DataAccess
             DM.CreateView(OPUS.Main.DBView.Patient);
         }
 
-        [OpusUpdate.OpusDB(2514, OPUS.Main.OpusAppVer.Opus71, 2514, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2514, OpusAppVer.Opus71, 2514, OPUS.Main.OpusBuild.General)]
         public void Update2514()
         {
             // The existing CustomerAddress column of InvoicePaymentRecord is brought in line with
@@ -119,21 +119,21 @@ namespace OPUS.DataAccess
             UpdateExistingColumn("InvoicePaymentRecord", "CustomerAddress");
         }
 
-        [OpusUpdate.OpusDB(2515, OPUS.Main.OpusAppVer.Opus71, 2515, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2515, OpusAppVer.Opus71, 2515, OPUS.Main.OpusBuild.General)]
         public void Update2515()
         {
             // Create "SearchFreeWorkPeriodsBELSAVEL" procedure
             DM.CreateSP(OPUS.Main.DBSP.SearchFreeWorkPeriodsBELSAVEL);
         }
 
-        [OpusUpdate.OpusDB(2516, OPUS.Main.OpusAppVer.Opus71, 2516, OPUS.Main.OpusBuild.Client)]
+        [OpusDB(2516, OpusAppVer.Opus71, 2516, OPUS.Main.OpusBuild.General)]
         public void Update2516()
         {
             // Create "Createpedstatistics"
             DM.CreateSP(OPUS.Main.DBSP.Createpedstatistics);
         }
 
-        [OpusDB(2517, OpusAppVer.Opus71, 2517, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2517, OpusAppVer.Opus71, 2517, OPUS.Main.OpusBuild.General)]
         public void Update2517()
         {
             // Delete external service if running in private sector
@@ -151,7 +151,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sb.ToString());
         }
 
-        [OpusDB(2518, OpusAppVer.Opus71, 2518, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2518, OpusAppVer.Opus71, 2518, OPUS.Main.OpusBuild.General)]
         public void Update2518()
         {
             // Delete existing field on "PRIVILIXService" table
@@ -163,24 +163,24 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.PRIVILIXService, OPUS.Main.PRIVILIXService.ScheduledTime);
         }
 
-        [OpusDB(2519, OpusAppVer.Opus71, 2519, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2519, OpusAppVer.Opus71, 2519, OPUS.Main.OpusBuild.General)]
         public void Update2519()
         {
         }
 
-        [OpusDB(2520, OpusAppVer.Opus71, 2520, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2520, OpusAppVer.Opus71, 2520, OPUS.Main.OpusBuild.General)]
         public void Update2520()
         {
         }
 
-        [OpusUpdate.OpusDB(2521, OPUS.Main.OpusAppVer.Opus71, 2521, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2521, OpusAppVer.Opus71, 2521, OPUS.Main.OpusBuild.General)]
         public void Update2521()
         {
             // PermissionEntity - New Journal2 permissions enable/disable
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Main.Entity.Journal2.GetHashCode(), true);
         }
 
-        [OpusDB(2522, OpusAppVer.Opus71, 2522, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2522, OpusAppVer.Opus71, 2522, OPUS.Main.OpusBuild.General)]
         public void Update2522()
         {
             // CustomerHistory - Guardian1PhoneMobile
@@ -192,7 +192,7 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.CustomerHistory, OPUS.Main.CustomerHistory.Guardian2PhoneMobile);
         }
 
-        [OpusDB(2523, OpusAppVer.Opus71, 2523, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2523, OpusAppVer.Opus71, 2523, OPUS.Main.OpusBuild.General)]
         public void Update2523()
         {
             // Announcement - GuardianFirstName
@@ -212,14 +212,14 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.Announcement, OPUS.Main.Announcement.Guardian2LastName);
         }
 
-        [OpusDB(2524, OpusAppVer.Opus71, 2524, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2524, OpusAppVer.Opus71, 2524, OPUS.Main.OpusBuild.General)]
         public void Update2524()
         {
             // Predefined Setting row 403 is added or updated from the built-in table.
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 403, true);
         }
 
-        [OpusUpdate.OpusDB(2525, OPUS.Main.OpusAppVer.Opus71, 2525, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2525, OpusAppVer.Opus71, 2525, OPUS.Main.OpusBuild.General)]
         public void Update2525()
         {
             // ExternalService - Handle SSB external service
@@ -245,13 +245,13 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sb.ToString());
         }
 
-        [OpusDB(2526, OpusAppVer.Opus71, 2526, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2526, OpusAppVer.Opus71, 2526, OPUS.Main.OpusBuild.General)]
         public void Update2526()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 404, true);
         }
 
-        [OpusDB(2527, OpusAppVer.Opus71, 2527, OPUS.Main.OpusBuild.Client)]
+        [OpusDB(2527, OpusAppVer.Opus71, 2527, OPUS.Main.OpusBuild.General)]
         public void Update2527()
         {
             // Set "Fordeling" difference table to journal for all locked dentalrecords
@@ -269,14 +269,14 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(SQL.ToString());
         }
 
-        [OpusDB(2528, OpusAppVer.Opus71, 2528, OPUS.Main.OpusBuild.Client)]
+        [OpusDB(2528, OpusAppVer.Opus71, 2528, OPUS.Main.OpusBuild.General)]
         public void Update2528()
         {
             // Predefined PermissionEntity row 124 is added or updated.
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 124, true);
         }
 
-        [OpusDB(2529, OpusAppVer.Opus71, 2529, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2529, OpusAppVer.Opus71, 2529, OPUS.Main.OpusBuild.General)]
         public void Update2529()
         {
             // Announcement - GuardianToRemove
@@ -288,7 +288,7 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.Announcement, OPUS.Main.Announcement.Guardian2ToRemove);
         }
 
-        [OpusDB(2530, OpusAppVer.Opus71, 2530, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2530, OpusAppVer.Opus71, 2530, OPUS.Main.OpusBuild.General)]
         public void Update2530()
         {
             // PRIVILIXService - AutoDeleteGuardians (new column)
@@ -296,7 +296,7 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.PRIVILIXService, OPUS.Main.PRIVILIXService.AutoDeleteGuardians);
         }
 
-        [OpusDB(2531, OpusAppVer.Opus71, 2531, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2531, OpusAppVer.Opus71, 2531, OPUS.Main.OpusBuild.General)]
         public void Update2531()
         {
             // PatientActor - ConsentToMarketing
@@ -315,7 +315,7 @@ namespace OPUS.DataAccess
             DM.CreateSP(OPUS.Main.DBSP.UpdatePatient);
         }
 
-        [OpusDB(2532, OpusAppVer.Opus71, 2532, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2532, OpusAppVer.Opus71, 2532, OPUS.Main.OpusBuild.General)]
         public void Update2532()
         {
             // NoPatientActor - SchoolDistrictArea
@@ -323,20 +323,20 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.NoPatientActor, OPUS.Main.NoPatientActor.SchoolDistrictArea);
         }
 
-        [OpusDB(2533, OpusAppVer.Opus71, 2533, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2533, OpusAppVer.Opus71, 2533, OPUS.Main.OpusBuild.General)]
         public void Update2533()
         {
             DM.CreateSP(OPUS.Main.DBSP.SelectHealthFullByID);
         }
 
-        [OpusDB(2539, OpusAppVer.Opus71, 2539, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2539, OpusAppVer.Opus71, 2539, OPUS.Main.OpusBuild.General)]
         public void Update2539()
         {
             // ExternalService - Change locked PRIVILIX services to be locked for config (ExternalServices)
             MSSQLDM.ExecuteSQL("UPDATE ExternalService SET DisplayFields = 7 WHERE ExternalServiceGUID = 'EC9B6B4F-3129-4FE6-B97F-E6D099E62356'");
         }
 
-        [OpusDB(2545, OpusAppVer.Opus71, 2545, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2545, OpusAppVer.Opus71, 2545, OPUS.Main.OpusBuild.General)]
         public void Update2545()
         {
             // Add new colums to table CustomerHistory 
@@ -356,7 +356,7 @@ namespace OPUS.DataAccess
             DM.CreateView(OPUS.Main.DBView.Patient);
         }
 
-        [OpusDB(2546, OpusAppVer.Opus71, 2546, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2546, OpusAppVer.Opus71, 2546, OPUS.Main.OpusBuild.General)]
         public void Update2546()
         {
             // NoPatientActor
@@ -368,7 +368,7 @@ namespace OPUS.DataAccess
             DM.CreateSP(OPUS.Main.DBSP.InsertPatientNo);
         }
 
-        [OpusDB(2547, OpusAppVer.Opus71, 2547, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2547, OpusAppVer.Opus71, 2547, OPUS.Main.OpusBuild.General)]
         public void Update2547()
         {
             // BookingModelObject - OnlineDescription
@@ -382,18 +382,18 @@ namespace OPUS.DataAccess
             DM.CreateSP(OPUS.Main.DBSP.UpdateBookingModel);
         }
 
-        [OpusDB(2548, OpusAppVer.Opus71, 2548, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2548, OpusAppVer.Opus71, 2548, OPUS.Main.OpusBuild.General)]
         public void Update2548()
         {
         }
 
-        [OpusDB(2549, OpusAppVer.Opus71, 2549, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2549, OpusAppVer.Opus71, 2549, OPUS.Main.OpusBuild.General)]
         public void Update2549()
         {
             DM.CreateSP(OPUS.Main.DBSP.SelectPeriodontalDeepestPocketByPatientID);
         }
 
-        [OpusDB(2550, OpusAppVer.Opus71, 2550, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2550, OpusAppVer.Opus71, 2550, OPUS.Main.OpusBuild.General)]
         public void Update2550()
         {
             // XRay Announcements - Add ImportUser_Id as a field and set missing UserId in CustomerHistory to -1.
@@ -405,7 +405,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE CustomerHistory SET User_ID = -1 WHERE User_ID IS NULL");
         }
 
-        [OpusDB(2551, OpusAppVer.Opus71, 2551, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2551, OpusAppVer.Opus71, 2551, OPUS.Main.OpusBuild.General)]
         public void Update2551()
         {
             // PRIVILIXService - AutoResync (new column)
@@ -417,7 +417,7 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.PRIVILIXService, OPUS.Main.PRIVILIXService.AutoResyncDate);
         }
 
-        [OpusDB(2552, OpusAppVer.Opus71, 2552, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2552, OpusAppVer.Opus71, 2552, OPUS.Main.OpusBuild.General)]
         public void Update2552()
         {
             // (NEW) PRIVILIXService - ImportNewPatients
@@ -425,27 +425,27 @@ namespace OPUS.DataAccess
                 DM.CreateField(ObjectTable.PRIVILIXService, OPUS.Main.PRIVILIXService.ImportNewPatients);
         }
 
-        [OpusUpdate.OpusDB(2553, OPUS.Main.OpusAppVer.Opus71, 2553, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2553, OpusAppVer.Opus71, 2553, OPUS.Main.OpusBuild.General)]
         public void Update2553()
         {
             // Create "SearchFreeWorkPeriodsBELSAVEL" procedure
             DM.CreateSP(OPUS.Main.DBSP.SearchFreeWorkPeriodsBELSAVEL);
         }
 
-        [OpusDB(2554, OpusAppVer.Opus71, 2554, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2554, OpusAppVer.Opus71, 2554, OPUS.Main.OpusBuild.General)]
         public void Update2554()
         {
             DM.CreateSP(OPUS.Main.DBSP.InsertPatientNo);
         }
 
-        [OpusDB(2555, OpusAppVer.Opus71, 2555, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2555, OpusAppVer.Opus71, 2555, OPUS.Main.OpusBuild.General)]
         public void Update2555()
         {
             DM.CreateSP(OPUS.Main.DBSP.InsertGuardian);
             DM.CreateSP(OPUS.Main.DBSP.UpdateGuardian);
         }
 
-        [OpusDB(2556, OpusAppVer.Opus71, 2556, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2556, OpusAppVer.Opus71, 2556, OPUS.Main.OpusBuild.General)]
         public void Update2556()
         {
             // PRIVILIXService - Add columns (AutoResync, AutoResyncDate) => (EnableFullSync, FullSyncDate)
@@ -475,7 +475,7 @@ namespace OPUS.DataAccess
                 DM.DeleteField(ObjectTable.PRIVILIXService, OPUS.Main.PRIVILIXService.AutoResyncDate);
         }
 
-        [OpusDB(2562, OpusAppVer.Opus71, 2562, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2562, OpusAppVer.Opus71, 2562, OPUS.Main.OpusBuild.General)]
         public void Update2562()
         {
             // For a table check, the table name is passed as both the table and the object name.
@@ -484,7 +484,7 @@ namespace OPUS.DataAccess
                 DM.CreateTable(OPUS.Main.ObjectTable.BusinessAPIPermission);
         }
 
-        [OpusDB(2563, OpusAppVer.Opus71, 2563, OPUS.Main.OpusBuild.Client)]
+        [OpusDB(2563, OpusAppVer.Opus71, 2563, OPUS.Main.OpusBuild.General)]
         public void Update2563()
         {
             // The column name is passed as a literal string here, not as a named constant.
@@ -497,33 +497,33 @@ namespace OPUS.DataAccess
             DM.CreateSP(OPUS.Main.DBSP.InsertSeFKPatient);
         }
 
-        [OpusDB(2564, OpusAppVer.Opus71, 2564, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2564, OpusAppVer.Opus71, 2564, OPUS.Main.OpusBuild.General)]
         public void Update2564()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 405, true);
         }
 
-        [OpusUpdate.OpusDB(2565, OPUS.Main.OpusAppVer.Opus71, 2565, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2565, OpusAppVer.Opus71, 2565, OPUS.Main.OpusBuild.General)]
         public void Update2565()
         {
             // PermissionEntity - Enable all for new storage permissions
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Main.Entity.UnlockOpusStorage.GetHashCode(), true);
         }
 
-        [OpusUpdate.OpusDB(2566, OPUS.Main.OpusAppVer.Opus71, 2566, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2566, OpusAppVer.Opus71, 2566, OPUS.Main.OpusBuild.General)]
         public void Update2566()
         {
             // Update "SearchFreeWorkPeriodsBELSAVEL"
             DM.CreateSP(OPUS.Main.DBSP.SearchFreeWorkPeriodsBELSAVEL);
         }
 
-        [OpusDB(2567, OpusAppVer.Opus71, 2567, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2567, OpusAppVer.Opus71, 2567, OPUS.Main.OpusBuild.General)]
         public void Update2567()
         {
 
         }
 
-        [OpusUpdate.OpusDB(2568, OPUS.Main.OpusAppVer.Opus71, 2568, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2568, OpusAppVer.Opus71, 2568, OPUS.Main.OpusBuild.General)]
         public void Update2568()
         {
             // Setting - Add new settings
@@ -533,7 +533,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 409, true);
         }
 
-        [OpusDB(2569, OpusAppVer.Opus71, 2569, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2569, OpusAppVer.Opus71, 2569, OPUS.Main.OpusBuild.General)]
         public void Update2569()
         {
             if (!DM.ObjectExist(ObjectType.Column, ObjectTable.PreLastName, OPUS.Main.PreLastName.ChangeType, true, false))
@@ -544,7 +544,7 @@ namespace OPUS.DataAccess
             DM.CreateView(OPUS.Main.DBView.Customer);
         }
 
-        [OpusDB(2570, OpusAppVer.Opus71, 2570, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2570, OpusAppVer.Opus71, 2570, OPUS.Main.OpusBuild.General)]
         public void Update2570()
         {
             if (!DM.ObjectExist(ObjectType.Column, ObjectTable.PayTerminalPhysical, OPUS.Main.PayTerminalPhysical.ManualPayment, true, false))
@@ -555,28 +555,28 @@ namespace OPUS.DataAccess
             DM.CreateSP(OPUS.Main.DBSP.UpdatePayTerminalPhysical);
         }
 
-        [OpusDB(2571, OpusAppVer.Opus71, 2571, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2571, OpusAppVer.Opus71, 2571, OPUS.Main.OpusBuild.General)]
         public void Update2571()
         {
             //Update XRay settings row name from Trophy to Carestream
             MSSQLDM.ExecuteSQL("UPDATE XRaySettings SET Name = 'Carestream' WHERE Name = 'Trophy'");
         }
 
-        [OpusDB(2572, OpusAppVer.Opus71, 2572, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2572, OpusAppVer.Opus71, 2572, OPUS.Main.OpusBuild.General)]
         public void Update2572()
         {
             // Empty for now
         }
 
 
-        [OpusDB(2573, OpusAppVer.Opus71, 2573, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2573, OpusAppVer.Opus71, 2573, OPUS.Main.OpusBuild.General)]
         public void Update2573()
         {
             if (!DM.ObjectExist(ObjectType.Table, OPUS.Main.ObjectTable.PatientXRayData, OPUS.Main.ObjectTable.PatientXRayData, true, false))
                 DM.CreateTable(OPUS.Main.ObjectTable.PatientXRayData);
         }
 
-        [OpusDB(2574, OpusAppVer.Opus71, 2574, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2574, OpusAppVer.Opus71, 2574, OPUS.Main.OpusBuild.General)]
         public void Update2574()
         {
             // Supply takes its culture from the login info and is also given the same LoginInfo,
@@ -595,7 +595,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("Update Treatment Set Insurance_Guid='{8CC9E9A2-AB4F-4EFD-BAF5-3D0C4E4FD679}' Where Insurance_Guid='{91924E65-C161-4512-8A52-4C498D834425}'");
         }
 
-        [OpusDB(2575, OpusAppVer.Opus71, 2575, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2575, OpusAppVer.Opus71, 2575, OPUS.Main.OpusBuild.General)]
         public void Update2575()
         {
             Supply sup = new Supply(MSSQLDM.LoginInfo.DBCulture);
@@ -603,12 +603,12 @@ namespace OPUS.DataAccess
             sup.SpecialFunctionUpdateZipcode();
         }
 
-        [OpusDB(2576, OpusAppVer.Opus71, 2576, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2576, OpusAppVer.Opus71, 2576, OPUS.Main.OpusBuild.General)]
         public void Update2576()
         {
         }
 
-        [OpusDB(2583, OpusAppVer.Opus71, 2583, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2583, OpusAppVer.Opus71, 2583, OPUS.Main.OpusBuild.General)]
         public void Update2583()
         {
             if (!DM.ObjectExist(ObjectType.Column, ObjectTable.User, OPUS.Main.Employee.AnonymizedTimebook, true, false))
@@ -623,20 +623,20 @@ namespace OPUS.DataAccess
             DM.CreateSP(OPUS.Main.DBSP.SelectUserByID);
         }
 
-        [OpusDB(2584, OpusAppVer.Opus71, 2584, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2584, OpusAppVer.Opus71, 2584, OPUS.Main.OpusBuild.General)]
         public void Update2584()
         {
             DM.CreateSP(OPUS.Main.DBSP.InsertBooking);
         }
 
-        [OpusDB(2585, OpusAppVer.Opus71, 2585, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2585, OpusAppVer.Opus71, 2585, OPUS.Main.OpusBuild.General)]
         public void Update2585()
         {
             // Change Description of CostEstimate to varchar(5000)
             DM.UpdateField(ObjectTable.lnkCostEstimateDentalRecord, OPUS.Main.CostEstimate.Description, FieldType.opVarchar, 5000);
         }
 
-        [OpusUpdate.OpusDB(2586, OPUS.Main.OpusAppVer.Opus71, 2586, OPUS.Main.OpusBuild.Client)]
+        [OpusDB(2586, OpusAppVer.Opus71, 2586, OPUS.Main.OpusBuild.General)]
         public void Update2586()
         {
             // Update self pay ExamAll price to 30380,00. 
@@ -647,7 +647,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE Prices SET Rate2 = '30380' WHERE PriceList_GUID = '854EBCD5-3700-4FE1-9B35-B69AD1D66841' AND Price_GUID = 'C59753F9-637A-4391-87C9-3DC81804A1A6'");
         }
 
-        [OpusDB(2587, OpusAppVer.Opus71, 2587, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2587, OpusAppVer.Opus71, 2587, OPUS.Main.OpusBuild.General)]
         public void Update2587()
         {
             // Each index is created only if an index of that name is missing on that table. An
@@ -666,13 +666,13 @@ namespace OPUS.DataAccess
                 DM.CreateIndex(OPUS.Main.ObjectTable.WorkPeriod, "IX_Workperiod_Resource_ID_PeriodStart_Duration");
         }
 
-        [OpusUpdate.OpusDB(2588, OPUS.Main.OpusAppVer.Opus71, 2588, OPUS.Main.OpusBuild.Standalone)]
+        [OpusDB(2588, OpusAppVer.Opus71, 2588, OPUS.Main.OpusBuild.General)]
         public void Update2588()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 410, true);
         }
 
-        [OpusDB(2594, OpusAppVer.Opus71, 2594, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2594, OpusAppVer.Opus71, 2594, OPUS.Main.OpusBuild.General)]
         public void Update2594()
         {
             if (!DM.ObjectExist(ObjectType.Column, ObjectTable.NoBehForm, OPUS.Main.NoBehForm.FraDato, true, false))
@@ -692,7 +692,7 @@ namespace OPUS.DataAccess
             sup.SpecialFunctionUpdateNoBehForm();
         }
 
-        [OpusDB(2595, OpusAppVer.Opus71, 2595, OPUS.Main.OpusBuild.All)]
+        [OpusDB(2595, OpusAppVer.Opus71, 2595, OPUS.Main.OpusBuild.General)]
         public void Update2595()
         {
             // The existence check uses BookingModelObject.Description but updates

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
     {
         #region 71 Updates
 
-        [OpusDB(2596, OpusAppVer.Opus71, 2596, OpusBuild.All)]
+        [OpusDB(2596, OpusAppVer.Opus71, 2596, OPUS.Main.OpusBuild.General)]
         public void Update2596()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Audit", "ConsentURL"))
@@ -28,7 +28,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2597, OpusAppVer.Opus71, 2597, OpusBuild.All)]
+        [OpusDB(2597, OpusAppVer.Opus71, 2597, OPUS.Main.OpusBuild.General)]
         public void Update2597()
         {
             // PermissionEntity.DefaultPermission
@@ -37,7 +37,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE Permission SET Permission = Permission - 256 WHERE PermissionEntity_ID = 14 AND Permission >= 256");
         }
 
-        [OpusDB(2598, OpusAppVer.Opus71, 2598, OpusBuild.All)]
+        [OpusDB(2598, OpusAppVer.Opus71, 2598, OPUS.Main.OpusBuild.General)]
         public void Update2598()
         {
             DM.CreateSP("InsertBooking");
@@ -49,7 +49,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertBookingImport");
         }
 
-        [OpusDB(2599, OpusAppVer.Opus71, 2599, OpusBuild.All)]
+        [OpusDB(2599, OpusAppVer.Opus71, 2599, OPUS.Main.OpusBuild.General)]
         public void Update2599()
         {
             // The column and both procedures are changed only when the column already exists. The
@@ -62,7 +62,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2600, OpusAppVer.Opus71, 2600, OpusBuild.All)]
+        [OpusDB(2600, OpusAppVer.Opus71, 2600, OPUS.Main.OpusBuild.General)]
         public void Update2600()
         {
             // The procedure is rebuilt together with the altered column so the two match.
@@ -73,25 +73,25 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2606, OpusAppVer.Opus71, 2606, OpusBuild.All)]
+        [OpusDB(2606, OpusAppVer.Opus71, 2606, OPUS.Main.OpusBuild.General)]
         public void Update2606()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.ViewCourses, true);
         }
 
-        [OpusDB(2607, OpusAppVer.Opus71, 2607, OpusBuild.All)]
+        [OpusDB(2607, OpusAppVer.Opus71, 2607, OPUS.Main.OpusBuild.General)]
         public void Update2607()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.ViewCourseHistory, true);
         }
 
-        [OpusDB(2608, OpusAppVer.Opus71, 2608, OpusBuild.All)]
+        [OpusDB(2608, OpusAppVer.Opus71, 2608, OPUS.Main.OpusBuild.General)]
         public void Update2608()
         {
             DM.CreateSP("UpdateBusiness");
         }
 
-        [OpusDB(2609, OpusAppVer.Opus71, 2609, OpusBuild.All)]
+        [OpusDB(2609, OpusAppVer.Opus71, 2609, OPUS.Main.OpusBuild.General)]
         public void Update2609()
         {
             // Supply needs the database culture and the login of the current connection to reach
@@ -104,13 +104,13 @@ namespace OPUS.DataAccess
             oSupply.SpecialFunctionUpdateSocialInsuranceOffices();
         }
 
-        [OpusDB(2610, OpusAppVer.Opus71, 2610, OpusBuild.NO)]
+        [OpusDB(2610, OpusAppVer.Opus71, 2610, OPUS.Main.OpusBuild.Norway)]
         public void Update2610()
         {
             DM.CreateTable("BookingNotification");
         }
 
-        [OpusDB(2611, OpusAppVer.Opus71, 2611, OpusBuild.SE)]
+        [OpusDB(2611, OpusAppVer.Opus71, 2611, OPUS.Main.OpusBuild.Sweden)]
         public void Update2611()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SePatientActor", "MandatoryAge"))
@@ -124,48 +124,48 @@ namespace OPUS.DataAccess
             DM.CreateSP("Createpedstatistics");
         }
 
-        [OpusDB(2617, OpusAppVer.Opus71, 2617, OpusBuild.All)]
+        [OpusDB(2617, OpusAppVer.Opus71, 2617, OPUS.Main.OpusBuild.General)]
         public void Update2617()
         {
             DM.CreateIndex("WorkPeriod", "IX_Workperiod_EmployeeID_DeletedID");
         }
 
-        [OpusDB(2618, OpusAppVer.Opus71, 2618, OpusBuild.SE)]
+        [OpusDB(2618, OpusAppVer.Opus71, 2618, OPUS.Main.OpusBuild.Sweden)]
         public void Update2618()
         {
             DM.CreateView("PriceListView2");
             DM.CreateView("TreatmentInsuranceView3");
         }
 
-        [OpusDB(2619, OpusAppVer.Opus71, 2619, OpusBuild.All)]
+        [OpusDB(2619, OpusAppVer.Opus71, 2619, OPUS.Main.OpusBuild.General)]
         public void Update2619()
         {
             DM.CreateIndex("Prices", "IX_Prices_PriceList_GUID_Price_GUID");
         }
 
-        [OpusDB(2620, OpusAppVer.Opus71, 2620, OpusBuild.All)]
+        [OpusDB(2620, OpusAppVer.Opus71, 2620, OPUS.Main.OpusBuild.General)]
         public void Update2620()
         {
             DM.CreateIndex("SMS", "IX_SMS_SmsSupplierID_Sent");
         }
 
-        [OpusDB(2625, OpusAppVer.Opus71, 2625, OpusBuild.All)]
+        [OpusDB(2625, OpusAppVer.Opus71, 2625, OPUS.Main.OpusBuild.General)]
         public void Update2625()
         {
         }
 
-        [OpusDB(2626, OpusAppVer.Opus71, 2626, OpusBuild.UK)]
+        [OpusDB(2626, OpusAppVer.Opus71, 2626, OPUS.Main.OpusBuild.General)]
         public void Update2626()
         {
             DM.CreateSP("SelectLicenseProfileXmlIntByLicenseProfileID");
         }
 
-        [OpusDB(2627, OpusAppVer.Opus71, 2627, OpusBuild.All)]
+        [OpusDB(2627, OpusAppVer.Opus71, 2627, OPUS.Main.OpusBuild.General)]
         public void Update2627()
         {
         }
 
-        [OpusDB(2628, OpusAppVer.Opus71, 2628, OpusBuild.All)]
+        [OpusDB(2628, OpusAppVer.Opus71, 2628, OPUS.Main.OpusBuild.General)]
         public void Update2628()
         {
             // Each table is created only if it is absent, so the step can be repeated. The link
@@ -184,12 +184,12 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2629, OpusAppVer.Opus71, 2629, OpusBuild.All)]
+        [OpusDB(2629, OpusAppVer.Opus71, 2629, OPUS.Main.OpusBuild.General)]
         public void Update2629()
         {
         }
 
-        [OpusDB(2630, OpusAppVer.Opus71, 2630, OpusBuild.All)]
+        [OpusDB(2630, OpusAppVer.Opus71, 2630, OPUS.Main.OpusBuild.General)]
         public void Update2630()
         {
             if (!DM.ObjectExist(ObjectType.Table, "Reconciliation", "Reconciliation"))
@@ -198,18 +198,18 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2631, OpusAppVer.Opus71, 2631, OpusBuild.All)]
+        [OpusDB(2631, OpusAppVer.Opus71, 2631, OPUS.Main.OpusBuild.General)]
         public void Update2631()
         {
         }
 
-        [OpusDB(2632, OpusAppVer.Opus71, 2632, OpusBuild.NO)]
+        [OpusDB(2632, OpusAppVer.Opus71, 2632, OPUS.Main.OpusBuild.Norway)]
         public void Update2632()
         {
             DM.CreateView("CustomerHistoryWithPeriods");
         }
 
-        [OpusDB(2633, OpusAppVer.Opus71, 2633, OpusBuild.All)]
+        [OpusDB(2633, OpusAppVer.Opus71, 2633, OPUS.Main.OpusBuild.General)]
         public void Update2633()
         {
             Supply oSupply = new Supply(this.MSSQLDM.LoginInfo.DBCulture)
@@ -230,7 +230,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("Update Treatment Set Insurance_Guid='{2BA8D03B-9182-441C-B36D-8A1361B49509}' Where Insurance_Guid='{785EC36A-044D-4D74-A948-47CBCBB92A55}'");
         }
 
-        [OpusDB(2634, OpusAppVer.Opus71, 2634, OpusBuild.All)]
+        [OpusDB(2634, OpusAppVer.Opus71, 2634, OPUS.Main.OpusBuild.General)]
         public void Update2634()
         {
             StringBuilder sb = new StringBuilder();
@@ -252,7 +252,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.DisableMouseWheelOnInputControls, true);
         }
 
-        [OpusDB(2635, OpusAppVer.Opus71, 2635, OpusBuild.NO)]
+        [OpusDB(2635, OpusAppVer.Opus71, 2635, OPUS.Main.OpusBuild.Norway)]
         public void Update2635()
         {
             // Deletes booking notifications for every business that has not been granted the
@@ -265,7 +265,7 @@ namespace OPUS.DataAccess
             DELETE FROM BookingNotification WHERE Business_Id NOT IN (SELECT * FROM @businessesThatApprove)");
         }
 
-        [OpusDB(2636, OpusAppVer.Opus71, 2636, OpusBuild.All)]
+        [OpusDB(2636, OpusAppVer.Opus71, 2636, OPUS.Main.OpusBuild.General)]
         public void Update2636()
         {
             Supply oSupply = new Supply(MSSQLDM.LoginInfo.DBCulture)
@@ -275,7 +275,7 @@ namespace OPUS.DataAccess
             oSupply.SpecialFunctionUpdateNoBehForm();
         }
 
-        [OpusDB(2637, OpusAppVer.Opus71, 2637, OpusBuild.All)]
+        [OpusDB(2637, OpusAppVer.Opus71, 2637, OPUS.Main.OpusBuild.General)]
         public void Update2637()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EmailHistory", "BookingStart"))
@@ -284,14 +284,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2638, OpusAppVer.Opus71, 2638, OpusBuild.All)]
+        [OpusDB(2638, OpusAppVer.Opus71, 2638, OPUS.Main.OpusBuild.General)]
         public void Update2638()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.Auto_classic, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.Auto_material, true);
         }
 
-        [OpusDB(2639, OpusAppVer.Opus71, 2639, OpusBuild.All)]
+        [OpusDB(2639, OpusAppVer.Opus71, 2639, OPUS.Main.OpusBuild.General)]
         public void Update2639()
         {
             // Changes only the default on the service definition. Registrations already in
@@ -301,7 +301,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(query);
         }
 
-        [OpusDB(2640, OpusAppVer.Opus71, 2640, OpusBuild.All)]
+        [OpusDB(2640, OpusAppVer.Opus71, 2640, OPUS.Main.OpusBuild.General)]
         public void Update2640()
         {
             if (!DM.ObjectExist(ObjectType.Column, "ExportedInvoices", "ExportedDate"))
@@ -310,14 +310,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2641, OpusAppVer.Opus71, 2641, OpusBuild.All)]
+        [OpusDB(2641, OpusAppVer.Opus71, 2641, OPUS.Main.OpusBuild.General)]
         public void Update2641()
         {
             var query = "UPDATE ExternalService SET DisplayFields = 7 WHERE ExternalServiceGUID = '68D66499-72E6-4B23-9FE6-15D9ECCC61F8'";
             MSSQLDM.ExecuteSQL(query);
         }
 
-        [OpusDB(2645, OpusAppVer.Opus71, 2645, OpusBuild.All)]
+        [OpusDB(2645, OpusAppVer.Opus71, 2645, OPUS.Main.OpusBuild.General)]
         public void Update2645()
         {
             // The procedures are recreated after the field change so that their parameters match
@@ -327,7 +327,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBookingModel");
         }
 
-        [OpusDB(2646, OpusAppVer.Opus71, 2646, OpusBuild.All)]
+        [OpusDB(2646, OpusAppVer.Opus71, 2646, OPUS.Main.OpusBuild.General)]
         public void Update2646()
         {
             // Fixar upp dubletter
@@ -350,7 +350,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2647, OpusAppVer.Opus71, 2647, OpusBuild.All)]
+        [OpusDB(2647, OpusAppVer.Opus71, 2647, OPUS.Main.OpusBuild.General)]
         public void Update2647()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Betaling", "PaymentLink"))
@@ -359,7 +359,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2648, OpusAppVer.Opus71, 2648, OpusBuild.All)]
+        [OpusDB(2648, OpusAppVer.Opus71, 2648, OPUS.Main.OpusBuild.General)]
         public void Update2648()
         {
             if (!DM.ObjectExist(ObjectType.Column, "ExportedInvoiceBatch", "SentDate"))
@@ -368,7 +368,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2649, OpusAppVer.Opus71, 2649, OpusBuild.All)]
+        [OpusDB(2649, OpusAppVer.Opus71, 2649, OPUS.Main.OpusBuild.General)]
         public void Update2649()
         {
             // Rewrites only registrations still on the earlier URL, so any URL someone has
@@ -377,7 +377,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(query);
         }
 
-        [OpusDB(2650, OpusAppVer.Opus71, 2650, OpusBuild.All)]
+        [OpusDB(2650, OpusAppVer.Opus71, 2650, OPUS.Main.OpusBuild.General)]
         public void Update2650()
         {
             // An empty table is the fallback. If the predefined data holds no "PermissionEntity"
@@ -414,7 +414,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2651, OpusAppVer.Opus71, 2651, OpusBuild.All)]
+        [OpusDB(2651, OpusAppVer.Opus71, 2651, OPUS.Main.OpusBuild.General)]
         public void Update2651()
         {
             if (!DM.ObjectExist(ObjectType.Column, "XRaySettings", "ManualStart"))
@@ -423,7 +423,7 @@ namespace OPUS.DataAccess
             }
         }
         
-        [OpusDB(2655, OpusAppVer.Opus71, 2655, OpusBuild.All)]
+        [OpusDB(2655, OpusAppVer.Opus71, 2655, OPUS.Main.OpusBuild.General)]
         public void Update2655()
         {
             // Clears the default URL and every registered URL for this service, so installations
@@ -434,7 +434,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(queryURL);
         }
 
-        [OpusDB(2656, OpusAppVer.Opus71, 2656, OpusBuild.NO)]
+        [OpusDB(2656, OpusAppVer.Opus71, 2656, OPUS.Main.OpusBuild.Norway)]
         public void Update2656()
         {
             var query = "UPDATE ExternalService SET Description = 'Create admin user in FM' WHERE ExternalServiceGUID = 'E76DE60D-73C1-44F5-942C-351C36BB7D09'";
@@ -443,22 +443,22 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(query);
         }
 
-        [OpusDB(2657, OpusAppVer.Opus71, 2657, OpusBuild.All)]
+        [OpusDB(2657, OpusAppVer.Opus71, 2657, OPUS.Main.OpusBuild.General)]
         public void Update2657()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.DisableAutoLogout, true);
         }
 
-        [OpusDB(2658, OpusAppVer.Opus71, 2658, OpusBuild.All)]
+        [OpusDB(2658, OpusAppVer.Opus71, 2658, OPUS.Main.OpusBuild.General)]
         public void Update2658()
         {
         }
-        [OpusDB(2659, OpusAppVer.Opus71, 2659, OpusBuild.All)]
+        [OpusDB(2659, OpusAppVer.Opus71, 2659, OPUS.Main.OpusBuild.General)]
         public void Update2659()
         {
         }
 
-        [OpusDB(2663, OpusAppVer.Opus71, 2663, OpusBuild.All)]
+        [OpusDB(2663, OpusAppVer.Opus71, 2663, OPUS.Main.OpusBuild.General)]
         public void Update2663()
         {
             // PropNB has been used instead of PropName since the first releases of 7.1 because PropName was specified as BLOB type in xml file. 
@@ -474,7 +474,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2664, OpusAppVer.Opus71, 2664, OpusBuild.All)]
+        [OpusDB(2664, OpusAppVer.Opus71, 2664, OPUS.Main.OpusBuild.General)]
         public void Update2664()
         {
             // PropNB has been used instead of PropName since the first releases of 7.1 because PropName was specified as BLOB type in xml file. 
@@ -487,24 +487,24 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2665, OpusAppVer.Opus71, 2665, OpusBuild.All)]
+        [OpusDB(2665, OpusAppVer.Opus71, 2665, OPUS.Main.OpusBuild.General)]
         public void Update2665()
         {
             UpdateExistingColumn("TraumeUImport", "RefID");
             UpdateExistingColumn("TraumeUImport", "OldRefID");
         }
 
-        [OpusDB(2666, OpusAppVer.Opus71, 2666, OpusBuild.All)]
+        [OpusDB(2666, OpusAppVer.Opus71, 2666, OPUS.Main.OpusBuild.General)]
         public void Update2666()
         {
         }
 
-        [OpusDB(2667, OpusAppVer.Opus71, 2667, OpusBuild.All)]
+        [OpusDB(2667, OpusAppVer.Opus71, 2667, OPUS.Main.OpusBuild.General)]
         public void Update2667()
         {
         }
 
-        [OpusDB(2668, OpusAppVer.Opus71, 2668, OpusBuild.NO)]
+        [OpusDB(2668, OpusAppVer.Opus71, 2668, OPUS.Main.OpusBuild.Norway)]
         public void Update2668()
         {
             if (!DM.ObjectExist(ObjectType.Table, "EhelseCodingSystem", "EhelseCodingSystem"))
@@ -528,7 +528,7 @@ namespace OPUS.DataAccess
             oSupply.SpecialFunctionUpdateTba();
         }
 
-        [OpusDB(2669, OpusAppVer.Opus71, 2669, OpusBuild.NO)]
+        [OpusDB(2669, OpusAppVer.Opus71, 2669, OPUS.Main.OpusBuild.Norway)]
         public void Update2669()
         {
             if (!DM.ObjectExist(ObjectType.Table, "lnkCustomerTbaServiceTypeEmployee", "lnkCustomerTbaServiceTypeEmployee"))
@@ -537,12 +537,12 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2670, OpusAppVer.Opus71, 2670, OpusBuild.All)]
+        [OpusDB(2670, OpusAppVer.Opus71, 2670, OPUS.Main.OpusBuild.General)]
         public void Update2670()
         {
         }
 
-        [OpusDB(2671, OpusAppVer.Opus71, 2671, OpusBuild.All)]
+        [OpusDB(2671, OpusAppVer.Opus71, 2671, OPUS.Main.OpusBuild.General)]
         public void Update2671()
         {
             if (!DM.ObjectExist(ObjectType.Index, "EcoExportItem", "IX_EcoExportItem_Exported_ID_INC_EcoExport_ID"))
@@ -551,12 +551,12 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2672, OpusAppVer.Opus71, 2672, OpusBuild.All)]
+        [OpusDB(2672, OpusAppVer.Opus71, 2672, OPUS.Main.OpusBuild.General)]
         public void Update2672()
         {
         }
 
-        [OpusDB(2673, OpusAppVer.Opus71, 2673, OpusBuild.All)]
+        [OpusDB(2673, OpusAppVer.Opus71, 2673, OPUS.Main.OpusBuild.General)]
         public void Update2673()
         {
             // The old SettlementFiles table is dropped if it is present. Settlement is then
@@ -569,7 +569,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("Settlement");
         }
 
-        [OpusDB(2674, OpusAppVer.Opus71, 2674, OpusBuild.All)]
+        [OpusDB(2674, OpusAppVer.Opus71, 2674, OPUS.Main.OpusBuild.General)]
         public void Update2674()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Settlement", "ProcessStatus"))
@@ -578,7 +578,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2675, OpusAppVer.Opus71, 2675, OpusBuild.NO)]
+        [OpusDB(2675, OpusAppVer.Opus71, 2675, OPUS.Main.OpusBuild.Norway)]
         public void Update2675()
         {
             StringBuilder sb = new StringBuilder();
@@ -597,12 +597,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sb.ToString());
         }
 
-        [OpusDB(2681, OpusAppVer.Opus71, 2681, OpusBuild.All)]
+        [OpusDB(2681, OpusAppVer.Opus71, 2681, OPUS.Main.OpusBuild.General)]
         public void Update2681()
         {
         }
 
-        [OpusDB(2682, OpusAppVer.Opus71, 2682, OpusBuild.SE)]
+        [OpusDB(2682, OpusAppVer.Opus71, 2682, OPUS.Main.OpusBuild.Sweden)]
         public void Update2682()
         {
             // The permission entity has to exist before a Permission row refers to it.
@@ -620,7 +620,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sb.ToString());
         }
 
-        [OpusDB(2683, OpusAppVer.Opus71, 2683, OpusBuild.FI)]
+        [OpusDB(2683, OpusAppVer.Opus71, 2683, OPUS.Main.OpusBuild.Finland)]
         public void Update2683()
         {
             // The Patient view and the Fi procedures are recreated after the column so they can
@@ -634,7 +634,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePatientFi");
         }
 
-        [OpusDB(2684, OpusAppVer.Opus71, 2684, OpusBuild.All)]
+        [OpusDB(2684, OpusAppVer.Opus71, 2684, OPUS.Main.OpusBuild.General)]
         public void Update2684()
         {
             if (!DM.ObjectExist(ObjectType.Column, "XRaySettings", "Username"))
@@ -654,23 +654,23 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE XRaySettings SET Username = Cmd, Password = DB, Cmd = '', DB = '' WHERE Name = 'Trios'");
         }
 
-        [OpusDB(2685, OpusAppVer.Opus71, 2685, OpusBuild.All)]
+        [OpusDB(2685, OpusAppVer.Opus71, 2685, OPUS.Main.OpusBuild.General)]
         public void Update2685()
         {
         }
 
-        [OpusDB(2686, OpusAppVer.Opus71, 2686, OpusBuild.All)]
+        [OpusDB(2686, OpusAppVer.Opus71, 2686, OPUS.Main.OpusBuild.General)]
         public void Update2686()
         {
         }
 
-        [OpusDB(2687, OpusAppVer.Opus71, 2687, OpusBuild.NO)]
+        [OpusDB(2687, OpusAppVer.Opus71, 2687, OPUS.Main.OpusBuild.Norway)]
         public void Update2687()
         {
             MSSQLDM.ExecuteSQL("UPDATE HealthField SET Priority = 0 WHERE Code = 1005");
         }
 
-        [OpusDB(2688, OpusAppVer.Opus71, 2688, OpusBuild.All)]
+        [OpusDB(2688, OpusAppVer.Opus71, 2688, OPUS.Main.OpusBuild.General)]
         public void Update2688()
         {
             Supply oSupply = new Supply(this.MSSQLDM.LoginInfo.DBCulture)
@@ -680,14 +680,14 @@ namespace OPUS.DataAccess
             oSupply.SpecialFunctionUpdateICD10();
         }
 
-        [OpusDB(2689, OpusAppVer.Opus71, 2689, OpusBuild.All)]
+        [OpusDB(2689, OpusAppVer.Opus71, 2689, OPUS.Main.OpusBuild.General)]
         public void Update2689()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.ViewBookingStatuses, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)eSetting.ViewBookingStatusHistory, true);
         }
 
-        [OpusDB(2690, OpusAppVer.Opus71, 2690, OpusBuild.All)]
+        [OpusDB(2690, OpusAppVer.Opus71, 2690, OPUS.Main.OpusBuild.General)]
         public void Update2690()
         {
             if (!DM.ObjectExist(ObjectType.Column, "XRaySettings", "Hyphen"))
@@ -696,12 +696,12 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2691, OpusAppVer.Opus71, 2691, OpusBuild.All)]
+        [OpusDB(2691, OpusAppVer.Opus71, 2691, OPUS.Main.OpusBuild.General)]
         public void Update2691()
         {
         }
 
-        [OpusDB(2694, OpusAppVer.Opus71, 2694, OpusBuild.NO)]
+        [OpusDB(2694, OpusAppVer.Opus71, 2694, OPUS.Main.OpusBuild.Norway)]
         public void Update2694()
         {
             StringBuilder sb = new StringBuilder();
@@ -719,7 +719,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sb.ToString());
         }
 
-        [OpusDB(2695, OpusAppVer.Opus71, 2695, OpusBuild.All)]
+        [OpusDB(2695, OpusAppVer.Opus71, 2695, OPUS.Main.OpusBuild.General)]
         public void Update2695()
         {
             if (!DM.ObjectExist(ObjectType.Column, "InvoicePaymentFile", "FileName"))

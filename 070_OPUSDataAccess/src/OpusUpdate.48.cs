@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// Each step checks before it creates, so running a step on a database that already has the
         /// object does nothing.
         /// </summary>
-        [OpusDB(2696, OpusAppVer.Opus71, 2696, OpusBuild.All)]
+        [OpusDB(2696, OpusAppVer.Opus71, 2696, OPUS.Main.OpusBuild.General)]
         public void Update2696()
         {
             if (!DM.ObjectExist(ObjectType.Index, "SMS", "IX_SMS_ExternalID_SMS_SupplierId"))
@@ -18,7 +18,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2697, OpusAppVer.Opus71, 2697, OpusBuild.All)]
+        [OpusDB(2697, OpusAppVer.Opus71, 2697, OPUS.Main.OpusBuild.General)]
         public void Update2697()
         {
             // The hash code of an enum value equals its underlying integer value, so this matches
@@ -27,7 +27,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.SetUsernameAndPassword.GetHashCode(), true);
         }
 
-        [OpusDB(2698, OpusAppVer.Opus71, 2698, OpusBuild.All)]
+        [OpusDB(2698, OpusAppVer.Opus71, 2698, OPUS.Main.OpusBuild.General)]
         public void Update2698()
         {
             if (!DM.ObjectExist(ObjectType.Table, "BusinessDimension", "BusinessDimension"))
@@ -36,7 +36,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2699, OpusAppVer.Opus71, 2699, OpusBuild.All)]
+        [OpusDB(2699, OpusAppVer.Opus71, 2699, OPUS.Main.OpusBuild.General)]
         public void Update2699()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Account", "Project"))
@@ -45,7 +45,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2700, OpusAppVer.Opus71, 2700, OpusBuild.All)]
+        [OpusDB(2700, OpusAppVer.Opus71, 2700, OPUS.Main.OpusBuild.General)]
         public void Update2700()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EconomySettingActor", "BellarenCostCenter"))
@@ -58,7 +58,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBusiness");
         }
 
-        [OpusDB(2701, OpusAppVer.Opus71, 2701, OpusBuild.All)]
+        [OpusDB(2701, OpusAppVer.Opus71, 2701, OPUS.Main.OpusBuild.General)]
         public void Update2701()
         {
             if (!DM.ObjectExist(ObjectType.Column, "RegExternalService", "BellarenExternalID"))
@@ -83,14 +83,14 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE ExternalService SET DisplayFields = 8199 WHERE ServiceID = 19; ");
         }
 
-        [OpusDB(2702, OpusAppVer.Opus71, 2702, OpusBuild.All)]
+        [OpusDB(2702, OpusAppVer.Opus71, 2702, OPUS.Main.OpusBuild.General)]
         public void Update2702()
         {
             // This step re-runs an earlier step in full, so that step must stay safe to repeat.
             Update2690();
         }
 
-        [OpusDB(2703, OpusAppVer.Opus71, 2703, OpusBuild.All)]
+        [OpusDB(2703, OpusAppVer.Opus71, 2703, OPUS.Main.OpusBuild.General)]
         public void Update2703()
         {
             // This step re-runs Update2691. Any change to that method also changes what this step
@@ -98,7 +98,7 @@ namespace OPUS.DataAccess
             Update2691();
         }
 
-        [OpusDB(2704, OpusAppVer.Opus71, 2704, OpusBuild.All)]
+        [OpusDB(2704, OpusAppVer.Opus71, 2704, OPUS.Main.OpusBuild.General)]
         public void Update2704()
         {
             if (!DM.ObjectExist(ObjectType.Column, "lnkCostEstimateDentalRecord", "VatRate"))
@@ -107,13 +107,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2705, OpusAppVer.Opus71, 2705, OpusBuild.Woker)]
+        [OpusDB(2705, OpusAppVer.Opus71, 2705, OPUS.Main.OpusBuild.General)]
         public void Update2705()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ConcurrentWebBookingsReport, true);
         }
 
-        [OpusDB(2706, OpusAppVer.Opus71, 2706, OpusBuild.Woker)]
+        [OpusDB(2706, OpusAppVer.Opus71, 2706, OPUS.Main.OpusBuild.General)]
         public void Update2706()
         {
             if (!DM.ObjectExist(ObjectType.Column, "ExternalService", "DefaultURL2"))
@@ -131,13 +131,13 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This step is kept empty so the sequence of step numbers stays intact.
         /// </summary>
-        [OpusDB(2718, OpusAppVer.Opus71, 2718, OpusBuild.All)]
+        [OpusDB(2718, OpusAppVer.Opus71, 2718, OPUS.Main.OpusBuild.General)]
         public void Update2718()
         {
 
         }
 
-        [OpusDB(2719, OpusAppVer.Opus71, 2719, OpusBuild.All)]
+        [OpusDB(2719, OpusAppVer.Opus71, 2719, OPUS.Main.OpusBuild.General)]
         public void Update2719()
         {
             // Both columns are set to integer type with no existence check.
@@ -145,7 +145,7 @@ namespace OPUS.DataAccess
             DM.UpdateField("TransReg", "Kod", FieldType.opInt);
         }
 
-        [OpusDB(2720, OpusAppVer.Opus71, 2720, OpusBuild.All)]
+        [OpusDB(2720, OpusAppVer.Opus71, 2720, OPUS.Main.OpusBuild.General)]
         public void Update2720()
         {
             // This only clears the call flag on booking objects that have no actor and have not
@@ -154,7 +154,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE BookingObject SET SetToBeCalled = 0 WHERE Actor_ID IS NULL AND SetToBeCalled = 1 AND Called = 0");
         }
 
-        [OpusDB(2721, OpusAppVer.Opus71, 2721, OpusBuild.All)]
+        [OpusDB(2721, OpusAppVer.Opus71, 2721, OPUS.Main.OpusBuild.General)]
         public void Update2721()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Account", "VatCode"))
@@ -163,19 +163,19 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2722, OpusAppVer.Opus71, 2722, OpusBuild.All)]
+        [OpusDB(2722, OpusAppVer.Opus71, 2722, OPUS.Main.OpusBuild.General)]
         public void Update2722()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.IsBusinessNoInLodri, true);
         }
 
-        [OpusDB(2723, OpusAppVer.Opus71, 2723, OpusBuild.All)]
+        [OpusDB(2723, OpusAppVer.Opus71, 2723, OPUS.Main.OpusBuild.General)]
         public void Update2723()
         {
 
         }
 
-        [OpusDB(2724, OpusAppVer.Opus71, 2724, OpusBuild.All)]
+        [OpusDB(2724, OpusAppVer.Opus71, 2724, OPUS.Main.OpusBuild.General)]
         public void Update2724()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EmployeeActor", "ConcurrentWebBookingsProvider"))
@@ -214,13 +214,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateEmployee");
         }
 
-        [OpusDB(2725, OpusAppVer.Opus71, 2725, OpusBuild.All)]
+        [OpusDB(2725, OpusAppVer.Opus71, 2725, OPUS.Main.OpusBuild.General)]
         public void Update2725()
         {
             DM.CreateSP("SelectEmployeeList");
         }
 
-        [OpusDB(2726, OpusAppVer.Opus71, 2726, OpusBuild.All)]
+        [OpusDB(2726, OpusAppVer.Opus71, 2726, OPUS.Main.OpusBuild.General)]
         public void Update2726()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Betaling", "OriginalDueDate"))
@@ -233,25 +233,25 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE Betaling SET OriginalDueDate = CONVERT(DATE, Forfall)");
         }
 
-        [OpusDB(2727, OpusAppVer.Opus71, 2727, OpusBuild.All)]
+        [OpusDB(2727, OpusAppVer.Opus71, 2727, OPUS.Main.OpusBuild.General)]
         public void Update2727()
         {
 
         }
 
-        [OpusDB(2728, OpusAppVer.Opus71, 2728, OpusBuild.All)]
+        [OpusDB(2728, OpusAppVer.Opus71, 2728, OPUS.Main.OpusBuild.General)]
         public void Update2728()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.IsOnlyAvailableObjectsInPreBooking, true);
         }
 
-        [OpusDB(2729, OpusAppVer.Opus71, 2729, OpusBuild.Woker)]
+        [OpusDB(2729, OpusAppVer.Opus71, 2729, OPUS.Main.OpusBuild.General)]
         public void Update2729()
         {
             MSSQLDM.ExecuteSQL("UPDATE ExternalService SET ServiceName = 'Convene' WHERE ExternalServiceGUID = '712F6397-C247-48EA-9AC3-74E2DD4888E8'");
         }
 
-        [OpusDB(2730, OpusAppVer.Opus71, 2730, OpusBuild.All)]
+        [OpusDB(2730, OpusAppVer.Opus71, 2730, OPUS.Main.OpusBuild.General)]
         public void Update2730()
         {
             // The field is altered every time this step runs, with no existence check, so it
@@ -259,7 +259,7 @@ namespace OPUS.DataAccess
             DM.UpdateField("FileEcoExport", "ResponseMessage", FieldType.opVarchar, 0, true);
         }
 
-        [OpusDB(2731, OpusAppVer.Opus71, 2731, OpusBuild.All)]
+        [OpusDB(2731, OpusAppVer.Opus71, 2731, OPUS.Main.OpusBuild.General)]
         public void Update2731()
         {
             if (!DM.ObjectExist(ObjectType.Column, "FileEcoExport", "ResponseXML"))
@@ -268,7 +268,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2732, OpusAppVer.Opus71, 2732, OpusBuild.All)]
+        [OpusDB(2732, OpusAppVer.Opus71, 2732, OPUS.Main.OpusBuild.General)]
         public void Update2732()
         {
             if (!DM.ObjectExist(ObjectType.Column, "FileEcoExport", "RequestXML"))
@@ -281,7 +281,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2733, OpusAppVer.Opus71, 2733, OpusBuild.All)]
+        [OpusDB(2733, OpusAppVer.Opus71, 2733, OPUS.Main.OpusBuild.General)]
         public void Update2733()
         {
             // The default URL and the URL stored per registration are updated together for the
@@ -291,7 +291,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE RegExternalService SET URL = 'https://customer.bellaren.com/api/bilag' WHERE ExternalService_GUID = 'A23745A9-B614-41D0-BE98-EFA4F9B85BCB'");
         }
 
-        [OpusDB(2734, OpusAppVer.Opus71, 2734, OpusBuild.All)]
+        [OpusDB(2734, OpusAppVer.Opus71, 2734, OPUS.Main.OpusBuild.General)]
         public void Update2734()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EcoExportItem", "VoucherNo"))
@@ -300,13 +300,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2735, OpusAppVer.Opus71, 2735, OpusBuild.Woker)]
+        [OpusDB(2735, OpusAppVer.Opus71, 2735, OPUS.Main.OpusBuild.General)]
         public void Update2735()
         {
             MSSQLDM.ExecuteSQL("UPDATE ExternalService SET ServiceName = 'Mobil bet', [Description] = 'Web service for nedlastning av OCR' WHERE ExternalServiceGUID = '68d66499-72e6-4b23-9fe6-15d9eccc61f8'");
         }
 
-        [OpusDB(2736, OpusAppVer.Opus71, 2736, OpusBuild.All)]
+        [OpusDB(2736, OpusAppVer.Opus71, 2736, OPUS.Main.OpusBuild.General)]
         public void Update2736()
         {
             // Same service as step 2733, now with a different host. Because this step runs later,
@@ -315,7 +315,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE RegExternalService SET URL = 'https://customer.bellaren.cloud/api/bilag' WHERE ExternalService_GUID = 'A23745A9-B614-41D0-BE98-EFA4F9B85BCB'");
         }
 
-        [OpusDB(2741, OpusAppVer.Opus71, 2741, OpusBuild.Test)]
+        [OpusDB(2741, OpusAppVer.Opus71, 2741, OPUS.Main.OpusBuild.General)]
         public void Update2741()
         {
             if (!DM.ObjectExist(ObjectType.Table, "EhelseCodingSystem", "EhelseCodingSystem"))
@@ -344,7 +344,7 @@ namespace OPUS.DataAccess
             new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = this.MSSQLDM.LoginInfo }.SpecialFunctionUpdateTba();
         }
 
-        [OpusDB(2742, OpusAppVer.Opus71, 2742, OpusBuild.Woker)]
+        [OpusDB(2742, OpusAppVer.Opus71, 2742, OPUS.Main.OpusBuild.General)]
         public void Update2742()
         {
             if (!DM.ObjectExist(ObjectType.Column, "NoPatientActor", "FreeCardCheckDate"))
@@ -360,7 +360,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertPatientNo");
         }
 
-        [OpusDB(2743, OpusAppVer.Opus71, 2743, OpusBuild.All)]
+        [OpusDB(2743, OpusAppVer.Opus71, 2743, OPUS.Main.OpusBuild.General)]
         public void Update2743()
         {
             if (!DM.ObjectExist(ObjectType.Column, "InvoicePaymentFile", "StatusType"))
@@ -374,14 +374,14 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE InvoicePaymentFile SET StatusType = 1 WHERE ReadStatus LIKE '%Innlesningen ble vellykket%' OR ReadStatus LIKE '%Inläsningen lyckades%' OR ReadStatus LIKE '%Read data succeeded%' OR ReadStatus LIKE '%Tietojen luku onnistui%' ");
         }
 
-        [OpusDB(2744, OpusAppVer.Opus71, 2744, OpusBuild.All)]
+        [OpusDB(2744, OpusAppVer.Opus71, 2744, OPUS.Main.OpusBuild.General)]
         public void Update2744()
         {
 
         }
 
 
-        [OpusDB(2745, OpusAppVer.Opus71, 2745, OpusBuild.All)]
+        [OpusDB(2745, OpusAppVer.Opus71, 2745, OPUS.Main.OpusBuild.General)]
         public void Update2745()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CommunicationTemplate", "TemplateNo"))
@@ -397,13 +397,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(2746, OpusAppVer.Opus71, 2746, OpusBuild.All)]
+        [OpusDB(2746, OpusAppVer.Opus71, 2746, OPUS.Main.OpusBuild.General)]
         public void Update2746()
         {
             new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = this.MSSQLDM.LoginInfo }.SpecialFunctionUpdateNoBehForm();
         }
 
-        [OpusDB(2747, OpusAppVer.Opus71, 2747, OpusBuild.All)]
+        [OpusDB(2747, OpusAppVer.Opus71, 2747, OPUS.Main.OpusBuild.General)]
         public void Update2747()
         {
             if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "SubunitNumber"))
@@ -417,19 +417,19 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBusiness");
         }
 
-        [OpusDB(2748, OpusAppVer.Opus71, 2748, OpusBuild.All)]
+        [OpusDB(2748, OpusAppVer.Opus71, 2748, OPUS.Main.OpusBuild.General)]
         public void Update2748()
         {
 
         }
 
-        [OpusDB(2749, OpusAppVer.Opus71, 2749, OpusBuild.All)]
+        [OpusDB(2749, OpusAppVer.Opus71, 2749, OPUS.Main.OpusBuild.General)]
         public void Update2749()
         {
             new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = this.MSSQLDM.LoginInfo }.SpecialFunctionUpdateCommunicationTemplate();
         }
 
-        [OpusDB(2750, OpusAppVer.Opus71, 2750, OpusBuild.Woker)]
+        [OpusDB(2750, OpusAppVer.Opus71, 2750, OPUS.Main.OpusBuild.General)]
         public void Update2750()
         {
             if (!DM.ObjectExist(ObjectType.Table, "NoNAV08072019", "NoNAV08072019"))
@@ -438,25 +438,25 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2751, OpusAppVer.Opus71, 2751, OpusBuild.All)]
+        [OpusDB(2751, OpusAppVer.Opus71, 2751, OPUS.Main.OpusBuild.General)]
         public void Update2751()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(2757, OpusAppVer.Opus71, 2757, OpusBuild.All)]
+        [OpusDB(2757, OpusAppVer.Opus71, 2757, OPUS.Main.OpusBuild.General)]
         public void Update2757()
         {
 
         }
 
-        [OpusDB(2758, OpusAppVer.Opus71, 2758, OpusBuild.Woker)]
+        [OpusDB(2758, OpusAppVer.Opus71, 2758, OPUS.Main.OpusBuild.General)]
         public void Update2758()
         {
             DM.CreateSP("InsertPatientNo");
         }
 
-        [OpusDB(2759, OpusAppVer.Opus71, 2759, OpusBuild.All)]
+        [OpusDB(2759, OpusAppVer.Opus71, 2759, OPUS.Main.OpusBuild.General)]
         public void Update2759()
         {
             if (!DM.ObjectExist(ObjectType.Index, "Journal", "IX_Journal_Kode_RefTBID"))
@@ -465,7 +465,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2765, OpusAppVer.Opus71, 2765, OpusBuild.All)]
+        [OpusDB(2765, OpusAppVer.Opus71, 2765, OPUS.Main.OpusBuild.General)]
         public void Update2765()
         {
             if (!DM.ObjectExist(ObjectType.Column, "InsuranceRatesNo", "TilDato"))
@@ -478,7 +478,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2767, OpusAppVer.Opus71, 2767, OpusBuild.All)]
+        [OpusDB(2767, OpusAppVer.Opus71, 2767, OPUS.Main.OpusBuild.General)]
         public void Update2767()
         {
             DM.CreateSP("SelectRecordTextTables");
@@ -486,7 +486,7 @@ namespace OPUS.DataAccess
             DM.CreateView("TreatmentInsuranceView");
         }
 
-        [OpusDB(2768, OpusAppVer.Opus71, 2768, OpusBuild.All)]
+        [OpusDB(2768, OpusAppVer.Opus71, 2768, OPUS.Main.OpusBuild.General)]
         public void Update2768()
         {
             // The column is only added when NExport exists. If the table is missing, the step just
@@ -499,7 +499,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(2774, OpusAppVer.Opus71, 2774, OpusBuild.All)]
+        [OpusDB(2774, OpusAppVer.Opus71, 2774, OPUS.Main.OpusBuild.General)]
         public void Update2774()
         {
             // The old rates for this price list are deleted before
@@ -518,13 +518,13 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("Update Treatment Set Insurance_Guid='{047CB53A-27E7-482F-BBFA-3BA7346BB526}' Where Insurance_Guid='{AD59273D-6A73-4FC3-85E9-F35371517579}'");
         }
 
-        [OpusDB(2775, OpusAppVer.Opus71, 2775, OpusBuild.All)]
+        [OpusDB(2775, OpusAppVer.Opus71, 2775, OPUS.Main.OpusBuild.General)]
         public void Update2775()
         {
 
         }
 
-        [OpusDB(2781, OpusAppVer.Opus71, 2781, OpusBuild.All)]
+        [OpusDB(2781, OpusAppVer.Opus71, 2781, OPUS.Main.OpusBuild.General)]
         public void Update2781()
         {
             if (!DM.ObjectExist(ObjectType.Index, "EcoExport", "IX_Company_ID"))
@@ -541,7 +541,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2782, OpusAppVer.Opus71, 2782, OpusBuild.All)]
+        [OpusDB(2782, OpusAppVer.Opus71, 2782, OPUS.Main.OpusBuild.General)]
         public void Update2782()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CommunicationTemplate", "Active"))
@@ -550,7 +550,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2783, OpusAppVer.Opus71, 2783, OpusBuild.All)]
+        [OpusDB(2783, OpusAppVer.Opus71, 2783, OPUS.Main.OpusBuild.General)]
         public void Update2783()
         {
             if (!DM.ObjectExist(ObjectType.Column, "HealthField", "FieldNameEnglish"))
@@ -563,7 +563,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateHealthField");
         }
 
-        [OpusDB(2784, OpusAppVer.Opus71, 2784, OpusBuild.Woker)]
+        [OpusDB(2784, OpusAppVer.Opus71, 2784, OPUS.Main.OpusBuild.General)]
         public void Update2784()
         {
             if (DM.ObjectExist(ObjectType.Table, "ExternalService", "ExternalService"))
@@ -574,20 +574,20 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2785, OpusAppVer.Opus71, 2785, OpusBuild.Test)]
+        [OpusDB(2785, OpusAppVer.Opus71, 2785, OPUS.Main.OpusBuild.General)]
         public void Update2785()
         {
             MSSQLDM.ExecuteSQL("UPDATE TbaServiceType SET Description = 'Parodonti' WHERE ServiceTypeGuid = '32608C8C-4E07-4BDE-A354-64F74AA5202F';");
 
         }
 
-        [OpusDB(2792, OpusAppVer.Opus71, 2792, OpusBuild.All)]
+        [OpusDB(2792, OpusAppVer.Opus71, 2792, OPUS.Main.OpusBuild.General)]
         public void Update2792()
         {
 
         }
 
-        [OpusDB(2793, OpusAppVer.Opus71, 2793, OpusBuild.All)]
+        [OpusDB(2793, OpusAppVer.Opus71, 2793, OPUS.Main.OpusBuild.General)]
         public void Update2793()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Computer", "Active"))
@@ -601,7 +601,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertComputer");
         }
 
-        [OpusDB(2794, OpusAppVer.Opus71, 2794, OpusBuild.All)]
+        [OpusDB(2794, OpusAppVer.Opus71, 2794, OPUS.Main.OpusBuild.General)]
         public void Update2794()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Recall", "EventValue"))
@@ -613,7 +613,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateRecall");
         }
 
-        [OpusDB(2795, OpusAppVer.Opus71, 2795, OpusBuild.Woker)]
+        [OpusDB(2795, OpusAppVer.Opus71, 2795, OPUS.Main.OpusBuild.General)]
         public void Update2795()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MainActor", "HasTestNumber"))
@@ -633,7 +633,7 @@ namespace OPUS.DataAccess
             DM.RefreshViews();
         }
 
-        [OpusDB(2796, OpusAppVer.Opus71, 2796, OpusBuild.All)]
+        [OpusDB(2796, OpusAppVer.Opus71, 2796, OPUS.Main.OpusBuild.General)]
         public void Update2796()
         {
             if (!DM.ObjectExist(ObjectType.Table, "ImportFile", "ImportFile"))
@@ -642,7 +642,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2797, OpusAppVer.Opus71, 2797, OpusBuild.Woker)]
+        [OpusDB(2797, OpusAppVer.Opus71, 2797, OPUS.Main.OpusBuild.General)]
         public void Update2797()
         {
             if (DM.ObjectExist(ObjectType.Column, "NoNAV0807", "User_ID"))
@@ -666,7 +666,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2798, OpusAppVer.Opus71, 2798, OpusBuild.Woker)]
+        [OpusDB(2798, OpusAppVer.Opus71, 2798, OPUS.Main.OpusBuild.General)]
         public void Update2798()
         {
             // The procedures are recreated before RefreshViews runs.
@@ -675,14 +675,14 @@ namespace OPUS.DataAccess
             DM.RefreshViews();
         }
 
-        [OpusDB(2799, OpusAppVer.Opus71, 2799, OpusBuild.All)]
+        [OpusDB(2799, OpusAppVer.Opus71, 2799, OPUS.Main.OpusBuild.General)]
         public void Update2799()
         {
 
         }
 
 
-        [OpusDB(2800, OpusAppVer.Opus71, 2800, OpusBuild.All)]
+        [OpusDB(2800, OpusAppVer.Opus71, 2800, OPUS.Main.OpusBuild.General)]
         public void Update2800()
         {
             if (!DM.ObjectExist(ObjectType.Column, "ExternalService", "DefaultURL2"))
@@ -704,14 +704,14 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE RegExternalService SET URL2 = 'https://maskinporten.no' WHERE ExternalService_GUID = '2C033D82-5D0C-420F-8D30-266990E083AC';");
         }
 
-        [OpusDB(2801, OpusAppVer.Opus71, 2801, OpusBuild.All)]
+        [OpusDB(2801, OpusAppVer.Opus71, 2801, OPUS.Main.OpusBuild.General)]
         public void Update2801()
         {
 
 
         }
 
-        [OpusDB(2802, OpusAppVer.Opus71, 2802, OpusBuild.All)]
+        [OpusDB(2802, OpusAppVer.Opus71, 2802, OPUS.Main.OpusBuild.General)]
         public void Update2802()
         {
             if (DM.ObjectExist(ObjectType.Column, "RegExternalService", "Password"))
@@ -721,32 +721,32 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2803, OpusAppVer.Opus71, 2803, OpusBuild.All)]
+        [OpusDB(2803, OpusAppVer.Opus71, 2803, OPUS.Main.OpusBuild.General)]
         public void Update2803()
         {
             DM.CreateSP("SelectTodayList");
         }
 
-        [OpusDB(2804, OpusAppVer.Opus71, 2804, OpusBuild.All)]
+        [OpusDB(2804, OpusAppVer.Opus71, 2804, OPUS.Main.OpusBuild.General)]
         public void Update2804()
         {
 
 
         }
 
-        [OpusDB(2805, OpusAppVer.Opus71, 2805, OpusBuild.All)]
+        [OpusDB(2805, OpusAppVer.Opus71, 2805, OPUS.Main.OpusBuild.General)]
         public void Update2805()
         {
 
         }
 
-        [OpusDB(2806, OpusAppVer.Opus71, 2806, OpusBuild.Woker)]
+        [OpusDB(2806, OpusAppVer.Opus71, 2806, OPUS.Main.OpusBuild.General)]
         public void Update2806()
         {
             new Main.ExternalServiceModifier() { LoginInfo = this.MSSQLDM.LoginInfo }.AddExternalServicesPersonService();
         }
 
-        [OpusDB(2807, OpusAppVer.Opus71, 2807, OpusBuild.All)]
+        [OpusDB(2807, OpusAppVer.Opus71, 2807, OPUS.Main.OpusBuild.General)]
         public void Update2807()
         {
             // This removes every export line whose amount is zero, across all exports, with no
@@ -754,25 +754,25 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("DELETE FROM EcoExportItem WHERE Amount = 0; ");
         }
 
-        [OpusDB(2808, OpusAppVer.Opus71, 2808, OpusBuild.All)]
+        [OpusDB(2808, OpusAppVer.Opus71, 2808, OPUS.Main.OpusBuild.General)]
         public void Update2808()
         {
 
         }
 
-        [OpusDB(2809, OpusAppVer.Opus71, 2809, OpusBuild.All)]
+        [OpusDB(2809, OpusAppVer.Opus71, 2809, OPUS.Main.OpusBuild.General)]
         public void Update2809()
         {
             new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = this.MSSQLDM.LoginInfo }.SpecialFunctionUpdateZipcode();
         }
 
-        [OpusDB(2810, OpusAppVer.Opus71, 2810, OpusBuild.Woker)]
+        [OpusDB(2810, OpusAppVer.Opus71, 2810, OPUS.Main.OpusBuild.General)]
         public void Update2810()
         {
             DM.CreateSP("InsertPatientNo");
         }
 
-        [OpusDB(2816, OpusAppVer.Opus71, 2816, OpusBuild.Woker)]
+        [OpusDB(2816, OpusAppVer.Opus71, 2816, OPUS.Main.OpusBuild.General)]
         public void Update2816()
         {
             // The default URL and every registration URL are updated together, so both point at

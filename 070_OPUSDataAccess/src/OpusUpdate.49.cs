@@ -6,11 +6,7 @@ using Microsoft.SqlServer.Management.Common;
 using Microsoft.SqlServer.Management.Sdk.Sfc;
 using Microsoft.SqlServer.Management.Smo;
 using OPUS.Main;
-using OPUS.CameraIntegration;
-using OPUS.Core;
-using OPUS.ConvertPicture;
 using OPUS.Crypto;
-using OPUS.Mail;
 using OPUS.DataAccess.Main;
 
 namespace OPUS.DataAccess
@@ -24,7 +20,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2817,
       ToBuildNumber = 2817,
-      OpusBuild = OpusBuild.OpusFB)]
+      OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2817()
     {
       // Changes only the row with internal number 102. If that row is missing, nothing happens.
@@ -35,7 +31,7 @@ namespace OPUS.DataAccess
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2818,
     ToBuildNumber = 2818,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2818()
     {
       // SQL Server refuses to alter a column that an index depends on. So the index is dropped
@@ -69,7 +65,7 @@ namespace OPUS.DataAccess
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2824,
     ToBuildNumber = 2824,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2824()
     {
     }
@@ -78,7 +74,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2825,
       ToBuildNumber = 2825,
-      OpusBuild = OpusBuild.OpusIS)]
+      OpusBuild = OPUS.Main.OpusBuild.Iceland)]
     public void Update2825()
     {
       MSSQLDM.ExecuteSQLWithDBEvent("UPDATE ExternalService SET ServiceName = 'Mobil bet', [Description] = 'Web service for nedlastning av OCR' WHERE ExternalServiceGUID = '68d66499-72e6-4b23-9fe6-15d9eccc61f8'");
@@ -88,7 +84,7 @@ namespace OPUS.DataAccess
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2826,
     ToBuildNumber = 2826,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2826()
     {      
     }
@@ -97,7 +93,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2827,
       ToBuildNumber = 2827,
-      OpusBuild = OpusBuild.OpusIS)]
+      OpusBuild = OPUS.Main.OpusBuild.Iceland)]
     public void Update2827()
     {
       if (DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "StartProcessTime"))
@@ -122,7 +118,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2828,
       ToBuildNumber = 2828,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2828()
     {
     }
@@ -131,7 +127,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2829,
       ToBuildNumber = 2829,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2829()
     {            
       // The Supply instance works through the login of the connection being upgraded, with its
@@ -149,7 +145,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2830,
       ToBuildNumber = 2830,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2830()
     {
       MSSQLDM.ExecuteSQLWithDBEvent("UPDATE Prices SET Rate2 = 46580 WHERE PriceList_GUID = 'F54E905B-CF74-472B-8D06-51AB7509462D' AND Price_GUID = '7305C82A-A1FA-4E8A-AEEF-69A434B78324';");
@@ -162,7 +158,7 @@ namespace OPUS.DataAccess
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2831,
     ToBuildNumber = 2831,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2831()
     {
     }
@@ -171,7 +167,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2832,
       ToBuildNumber = 2832,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2832()
     {
       MSSQLDM.ExecuteSQLWithDBEvent("UPDATE [Setting] SET DefaultValue = '3' WHERE SettingID = 173;");
@@ -184,7 +180,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2833,
       ToBuildNumber = 2833,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2833()
     {
     }
@@ -193,7 +189,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2835,
       ToBuildNumber = 2835,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2835()
     {
       Supply opusllib = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -219,7 +215,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2836,
       ToBuildNumber = 2836,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2836()
     {
       // Empties this price list completely before the prices are regenerated below. Without this,
@@ -234,7 +230,7 @@ namespace OPUS.DataAccess
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2837,
     ToBuildNumber = 2837,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2837()
     {
       // The PwdMigrated column marks that the Trios passwords have already been encrypted. Running
@@ -275,7 +271,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2838,
       ToBuildNumber = 2838,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2838()
     {
       Supply opusllib = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -290,7 +286,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2839,
       ToBuildNumber = 2839,
-      OpusBuild = OpusBuild.All)]
+      OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2839()
     {
       //radiography 
@@ -312,7 +308,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2840,
       ToBuildNumber = 2840,
-      OpusBuild = OpusBuild.All)]
+      OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2840()
     {
       // Creates the marker column without touching any passwords. After this step, Update2837
@@ -327,7 +323,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2841,
       ToBuildNumber = 2841,
-      OpusBuild = OpusBuild.All)]
+      OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2841()
     {
       // Each table is created only if missing, so the step can run again without errors.
@@ -357,7 +353,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2842,
       ToBuildNumber = 2842,
-      OpusBuild = OpusBuild.OpusIS)]
+      OpusBuild = OPUS.Main.OpusBuild.Iceland)]
     public void Update2842()
     {
       // Adds the Sectra external services, then the permission entity 220 that belongs to them.
@@ -369,7 +365,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2843,
       ToBuildNumber = 2843,
-      OpusBuild = OpusBuild.All)]
+      OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2843()
     {
       if (!DM.ObjectExist(ObjectType.Column, "XRaySettings", "ADLogin"))
@@ -382,7 +378,7 @@ namespace OPUS.DataAccess
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2844,
       ToBuildNumber = 2844,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2844()
     {
     }
@@ -391,7 +387,7 @@ namespace OPUS.DataAccess
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2845,
     ToBuildNumber = 2845,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2845()
     {
     }
@@ -400,7 +396,7 @@ namespace OPUS.DataAccess
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2846,
     ToBuildNumber = 2846,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2846()
     {
     }
@@ -409,7 +405,7 @@ namespace OPUS.DataAccess
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2847,
     ToBuildNumber = 2847,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2847()
     {
     }
@@ -418,7 +414,7 @@ namespace OPUS.DataAccess
 OpusVersion = OpusAppVer.Opus71,
 FromBuildNumber = 2848,
 ToBuildNumber = 2848,
-OpusBuild = OpusBuild.All)]
+OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2848()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 434, true);
@@ -440,7 +436,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2849,
     ToBuildNumber = 2849,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2849()
     {
     }
@@ -449,7 +445,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2850,
     ToBuildNumber = 2850,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2850()
     {
     }
@@ -458,7 +454,7 @@ OpusBuild = OpusBuild.All)]
        OpusVersion = OpusAppVer.Opus71,
        FromBuildNumber = 2851,
        ToBuildNumber = 2851,
-       OpusBuild = OpusBuild.OpusDK)]
+       OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2851()
     {
     }
@@ -467,7 +463,7 @@ OpusBuild = OpusBuild.All)]
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2852,
       ToBuildNumber = 2852,
-      OpusBuild = OpusBuild.OpusDK)]
+      OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2852()
     {
       // Individual price rows are removed first. Then all prices of the list are deleted, and only
@@ -491,7 +487,7 @@ OpusBuild = OpusBuild.All)]
      OpusVersion = OpusAppVer.Opus71,
      FromBuildNumber = 2853,
      ToBuildNumber = 2853,
-     OpusBuild = OpusBuild.All)]
+     OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2853()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 436, true);
@@ -513,7 +509,7 @@ OpusBuild = OpusBuild.All)]
   OpusVersion = OpusAppVer.Opus71,
   FromBuildNumber = 2854,
   ToBuildNumber = 2854,
-  OpusBuild = OpusBuild.All)]
+  OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2854()
     {
       if (!DM.ObjectExist(ObjectType.Column, "EmailSetting", "ProxyServer"))
@@ -530,7 +526,7 @@ OpusBuild = OpusBuild.All)]
      OpusVersion = OpusAppVer.Opus71,
      FromBuildNumber = 2855,
      ToBuildNumber = 2855,
-     OpusBuild = OpusBuild.All)]
+     OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2855()
     {
     }
@@ -539,7 +535,7 @@ OpusBuild = OpusBuild.All)]
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2856,
       ToBuildNumber = 2856,
-      OpusBuild = OpusBuild.All)]
+      OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2856()
     {
       // Repeats Update2853. That step only sets a default and applies the condition again, so
@@ -551,7 +547,7 @@ OpusBuild = OpusBuild.All)]
      OpusVersion = OpusAppVer.Opus71,
      FromBuildNumber = 2858,
      ToBuildNumber = 2858,
-     OpusBuild = OpusBuild.All)]
+     OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2858()
     {
     }
@@ -560,7 +556,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2859,
     ToBuildNumber = 2859,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2859()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 435, true);
@@ -570,7 +566,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2860,
     ToBuildNumber = 2860,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2860()
     {
       Update2853();
@@ -580,7 +576,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2861,
     ToBuildNumber = 2861,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2861()
     {
       // Repeats Update2854. Its column checks make a second run do nothing once both columns
@@ -592,7 +588,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2867,
     ToBuildNumber = 2867,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2867()
     {
     }
@@ -601,7 +597,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2868,
     ToBuildNumber = 2868,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2868()
     {
     }
@@ -610,7 +606,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2869,
     ToBuildNumber = 2869,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2869()
     {
       // Reaches Update2853 through Update2856.
@@ -621,7 +617,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2870,
     ToBuildNumber = 2870,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2870()
     {
       // Recreates the procedure from its current definition every time this step runs.
@@ -632,7 +628,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2871,
     ToBuildNumber = 2871,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2871()
     {
       // Makes sure predefined setting 434 exists before its registered value is checked.
@@ -654,7 +650,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2872,
     ToBuildNumber = 2872,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2872()
     {
     }
@@ -664,7 +660,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2873,
     ToBuildNumber = 2873,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2873()
     {
     }
@@ -673,7 +669,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2874,
     ToBuildNumber = 2874,
-    OpusBuild = OpusBuild.OpusIS)]
+    OpusBuild = OPUS.Main.OpusBuild.Iceland)]
     public void Update2874()
     {
       if (!DM.ObjectExist(ObjectType.Column, "MainActor", "HasTestNumber65"))
@@ -696,7 +692,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2875,
     ToBuildNumber = 2875,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2875()
     {
     }
@@ -705,7 +701,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2876,
     ToBuildNumber = 2876,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2876()
     {
     }
@@ -714,7 +710,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2877,
     ToBuildNumber = 2877,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2877()
     {
     }
@@ -723,7 +719,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2878,
     ToBuildNumber = 2878,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2878()
     {
       // Prices are deleted before their price list. The same list GUID is passed to
@@ -745,7 +741,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2884,
     ToBuildNumber = 2884,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2884()
     {
     }
@@ -754,7 +750,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2885,
     ToBuildNumber = 2885,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2885()
     {
       if (!DM.ObjectExist(ObjectType.Column, "SMSText", "Url2"))
@@ -775,7 +771,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2886,
     ToBuildNumber = 2886,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2886()
     {
     }
@@ -784,7 +780,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2887,
     ToBuildNumber = 2887,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2887()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 221, true);
@@ -795,7 +791,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2893,
     ToBuildNumber = 2893,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2893()
     {
     }
@@ -804,7 +800,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2894,
     ToBuildNumber = 2894,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2894()
     {
     }
@@ -813,7 +809,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2895,
     ToBuildNumber = 2895,
-    OpusBuild = OpusBuild.All)]
+    OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2895()
     {
       DM.CreateSP("DeleteRecordTextView");
@@ -823,7 +819,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2896,
     ToBuildNumber = 2896,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2896()
     {
       // Creates the claim tables only where they are missing, so running the step again does
@@ -846,7 +842,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2897,
     ToBuildNumber = 2897,
-    OpusBuild = OpusBuild.OpusIS)]
+    OpusBuild = OPUS.Main.OpusBuild.Iceland)]
     public void Update2897()
     {
       Supply opusllib = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -858,7 +854,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2898,
     ToBuildNumber = 2898,
-    OpusBuild = OpusBuild.OpusDK)]
+    OpusBuild = OPUS.Main.OpusBuild.Denmark)]
     public void Update2898()
     {
       if (!DM.ObjectExist(ObjectType.Column, "IsClaimApplication", "ReplySjukraID"))
@@ -877,7 +873,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2899,
     ToBuildNumber = 2899,
-    OpusBuild = OpusBuild.OpusIS)]
+    OpusBuild = OPUS.Main.OpusBuild.Iceland)]
     public void Update2899()
     {
       if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "FullSyncNow"))
@@ -890,7 +886,7 @@ OpusBuild = OpusBuild.All)]
     OpusVersion = OpusAppVer.Opus71,
     FromBuildNumber = 2900,
     ToBuildNumber = 2900,
-    OpusBuild = OpusBuild.OpusIS)]
+    OpusBuild = OPUS.Main.OpusBuild.Iceland)]
     public void Update2900()
     {
       if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AllAges"))
@@ -917,7 +913,7 @@ OpusBuild = OpusBuild.All)]
       OpusVersion = OpusAppVer.Opus71,
       FromBuildNumber = 2901,
       ToBuildNumber = 2901,
-      OpusBuild = OpusBuild.All)]
+      OpusBuild = OPUS.Main.OpusBuild.General)]
     public void Update2901()
     {
       StringBuilder sql = new StringBuilder();      

@@ -16,7 +16,7 @@ namespace OPUS.DataAccess
         /// method name, plus the app line and the builds it runs for. OpusBuild.All runs it for
         /// every build.
         /// </summary>
-        [OpusDB(1394, OpusAppVer.Opus60, 1394, OpusBuild.All)]
+        [OpusDB(1394, OpusAppVer.Opus60, 1394, OPUS.Main.OpusBuild.General)]
         public void Update1394()
         {
             // Predefined Setting rows are applied by id. Ids 202 and 204 are not in this list.
@@ -51,7 +51,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1395 / User Version 6.513
 
-        [OpusDB(1395, OpusAppVer.Opus60, 1395, OpusBuild.User)]
+        [OpusDB(1395, OpusAppVer.Opus60, 1395, OPUS.Main.OpusBuild.General)]
         public void Update1395()
         {
             // Keys come off in this order: first the foreign key that refers to the contract, then
@@ -85,7 +85,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1397 / User Version 6.513
 
-        [OpusDB(1397, OpusAppVer.Opus60, 1397, OpusBuild.User)]
+        [OpusDB(1397, OpusAppVer.Opus60, 1397, OPUS.Main.OpusBuild.General)]
         public void Update1397()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeFkPatientActor", "FKRegistered")))
@@ -99,7 +99,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1398 / User Version 6.513
 
-        [OpusDB(1398, OpusAppVer.Opus60, 1398, OpusBuild.All)]
+        [OpusDB(1398, OpusAppVer.Opus60, 1398, OPUS.Main.OpusBuild.General)]
         public void Update1398()
         {
             DM.CreateSP("SelectEmployeeByID");
@@ -108,7 +108,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1399 / User Version 6.513
 
-        [OpusDB(1399, OpusAppVer.Opus60, 1399, OpusBuild.User)]
+        [OpusDB(1399, OpusAppVer.Opus60, 1399, OPUS.Main.OpusBuild.General)]
         public void Update1399()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeFkPatientActor", "RecordMessageStartTreatment")))
@@ -129,7 +129,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1401 / User Version 6.513
 
-        [OpusDB(1401, OpusAppVer.Opus60, 1401, OpusBuild.All)]
+        [OpusDB(1401, OpusAppVer.Opus60, 1401, OPUS.Main.OpusBuild.General)]
         public void Update1401()
         {
             DM.CreateField("Certificate", "DatabaseCreationDate");
@@ -138,7 +138,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1402 / User Version 6.513
 
-        [OpusDB(1402, OpusAppVer.Opus60, 1402, OpusBuild.User)]
+        [OpusDB(1402, OpusAppVer.Opus60, 1402, OPUS.Main.OpusBuild.General)]
         public void Update1402()
         {
             // A failed drop is swallowed here, and the CreateTable calls below still run either
@@ -168,7 +168,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1404 / User Version 6.513
 
-        [OpusDB(1404, OpusAppVer.Opus60, 1404, OpusBuild.All)]
+        [OpusDB(1404, OpusAppVer.Opus60, 1404, OPUS.Main.OpusBuild.General)]
         public void Update1404()
         {
             DM.CreateSP("InsertPatient");
@@ -178,7 +178,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1405 / User Version 6.513
 
-        [OpusDB(1405, OpusAppVer.Opus60, 1405, OpusBuild.User)]
+        [OpusDB(1405, OpusAppVer.Opus60, 1405, OPUS.Main.OpusBuild.General)]
         public void Update1405()
         {
             DM.CreateSP("UpdateSeFKPatient");
@@ -189,7 +189,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1408 / User Version 6.513
 
-        [OpusDB(1408, OpusAppVer.Opus60, 1408, OpusBuild.User)]
+        [OpusDB(1408, OpusAppVer.Opus60, 1408, OPUS.Main.OpusBuild.General)]
         public void Update1408()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "Active")))
@@ -201,7 +201,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1410 / User Version 6.513
 
-        [OpusDB(1410, OpusAppVer.Opus60, 1410, OpusBuild.User)]
+        [OpusDB(1410, OpusAppVer.Opus60, 1410, OPUS.Main.OpusBuild.General)]
         public void Update1410()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeClaimMessageTreatments", "PlannedTreatmentDate")))
@@ -213,7 +213,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1412 / User Version 6.513
 
-        [OpusDB(1412, OpusAppVer.Opus60, 1412, OpusBuild.User)]
+        [OpusDB(1412, OpusAppVer.Opus60, 1412, OPUS.Main.OpusBuild.General)]
         public void Update1412()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "Treated")))
@@ -225,7 +225,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1414 / User Version 6.513
 
-        [OpusDB(1414, OpusAppVer.Opus60, 1414, OpusBuild.User)]
+        [OpusDB(1414, OpusAppVer.Opus60, 1414, OPUS.Main.OpusBuild.General)]
         public void Update1414()
         {
             // The old PreAssessmentClaim column is dropped without moving its data into
@@ -244,7 +244,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1416 / User Version 6.513
 
-        [OpusDB(1416, OpusAppVer.Opus60, 1416, OpusBuild.User)]
+        [OpusDB(1416, OpusAppVer.Opus60, 1416, OPUS.Main.OpusBuild.General)]
         public void Update1416()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeClaimMessageTreatments", "PreAssessmentPlannedRecord_ID")))
@@ -257,7 +257,7 @@ namespace OPUS.DataAccess
 
       #region DB Version 60.1418 / User Version 6.513
 
-        [OpusDB(1418, OpusAppVer.Opus60, 1418, OpusBuild.User)]
+        [OpusDB(1418, OpusAppVer.Opus60, 1418, OPUS.Main.OpusBuild.General)]
         public void Update1418()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeReferencePriceList", "AlternateTreatment")))
@@ -269,7 +269,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1420 / User Version 6.513
 
-        [OpusDB(1420, OpusAppVer.Opus60, 1420, OpusBuild.All)]
+        [OpusDB(1420, OpusAppVer.Opus60, 1420, OPUS.Main.OpusBuild.General)]
         public void Update1420()
         {
             DM.CreateSP("SelectPriceListViewByPriceListID");
@@ -279,7 +279,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1421 / User Version 6.513
 
-        [OpusDB(1421, OpusAppVer.Opus60, 1421, OpusBuild.User)]
+        [OpusDB(1421, OpusAppVer.Opus60, 1421, OPUS.Main.OpusBuild.General)]
         public void Update1421()
         {
             // ClaimID is widened to varchar(50) before the conversion runs, so converted values
@@ -292,7 +292,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1423 / User Version 6.513
 
-        [OpusDB(1423, OpusAppVer.Opus60, 1423, OpusBuild.All)]
+        [OpusDB(1423, OpusAppVer.Opus60, 1423, OPUS.Main.OpusBuild.General)]
         public void Update1423()
         {
 
@@ -301,7 +301,7 @@ namespace OPUS.DataAccess
         
         #region DB Version 60.1424 / User Version 6.513
 
-        [OpusDB(1424, OpusAppVer.Opus60, 1424, OpusBuild.User)]
+        [OpusDB(1424, OpusAppVer.Opus60, 1424, OPUS.Main.OpusBuild.General)]
         public void Update1424()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeFKResponseMessage", "SeFKResponseMessageID")))
@@ -314,7 +314,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1426 / User Version 6.513
 
-        [OpusDB(1426, OpusAppVer.Opus60, 1426, OpusBuild.User)]
+        [OpusDB(1426, OpusAppVer.Opus60, 1426, OPUS.Main.OpusBuild.General)]
         public void Update1426()
         {
             DM.CreateSP("SelectRecordTextTables");
@@ -324,7 +324,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1428 / User Version 6.513
 
-        [OpusDB(1428, OpusAppVer.Opus60, 1428, OpusBuild.All)]
+        [OpusDB(1428, OpusAppVer.Opus60, 1428, OPUS.Main.OpusBuild.General)]
         public void Update1428()
         {
             DM.CreateTable("ExaminationForm");
@@ -333,7 +333,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1429 / User Version 6.513
 
-        [OpusDB(1429, OpusAppVer.Opus60, 1429, OpusBuild.User)]
+        [OpusDB(1429, OpusAppVer.Opus60, 1429, OPUS.Main.OpusBuild.General)]
         public void Update1429()
         {
             int R = 0;
@@ -360,7 +360,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1431 / User Version 6.513
 
-        [OpusDB(1431, OpusAppVer.Opus60, 1431, OpusBuild.All)]
+        [OpusDB(1431, OpusAppVer.Opus60, 1431, OPUS.Main.OpusBuild.General)]
         public void Update1431()
         {
             // The index is dropped first because it covers TakstID. A column cannot be altered
@@ -375,7 +375,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1432 / User Version 6.513
 
-        [OpusDB(1432, OpusAppVer.Opus60, 1432, OpusBuild.User)]
+        [OpusDB(1432, OpusAppVer.Opus60, 1432, OPUS.Main.OpusBuild.General)]
         public void Update1432()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "FKResponseMessage")))
@@ -388,7 +388,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1434 / User Version 6.513
 
-        [OpusDB(1434, OpusAppVer.Opus60, 1434, OpusBuild.All)]
+        [OpusDB(1434, OpusAppVer.Opus60, 1434, OPUS.Main.OpusBuild.General)]
         public void Update1434()
         {
             DM.CreateSP("SelectEmployeeByID");
@@ -400,7 +400,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1435 / User Version 6.513
 
-        [OpusDB(1435, OpusAppVer.Opus60, 1435, OpusBuild.User)]
+        [OpusDB(1435, OpusAppVer.Opus60, 1435, OPUS.Main.OpusBuild.General)]
         public void Update1435()
         {
             DM.CreateTable("SePreDefDentalContract");
@@ -414,7 +414,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Flags combine with |. This conversion runs for the User and Test builds only.
         /// </summary>
-        [OpusDB(1439, OpusAppVer.Opus60, 1439, OpusBuild.User | OpusBuild.Test)]
+        [OpusDB(1439, OpusAppVer.Opus60, 1439, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update1439()
         {
             // Conversions run once at this version. Moving the step changes which schema they see.
@@ -425,7 +425,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1441 / User Version 6.513
 
-        [OpusDB(1441, OpusAppVer.Opus60, 1441, OpusBuild.All)]
+        [OpusDB(1441, OpusAppVer.Opus60, 1441, OPUS.Main.OpusBuild.General)]
         public void Update1441()
         {
             DM.CreateIndex("Journal", "IX_Journal_BehDato");
@@ -435,7 +435,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1442 / User Version 6.513
 
-        [OpusDB(1442, OpusAppVer.Opus60, 1442, OpusBuild.User)]
+        [OpusDB(1442, OpusAppVer.Opus60, 1442, OPUS.Main.OpusBuild.General)]
         public void Update1442()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "OpusClaimAmountResult")))
@@ -448,7 +448,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1443 / User Version 6.513
 
-        [OpusDB(1443, OpusAppVer.Opus60, 1443, OpusBuild.User)]
+        [OpusDB(1443, OpusAppVer.Opus60, 1443, OPUS.Main.OpusBuild.General)]
         public void Update1443()
         {
             // The column from step 1442 exists by now. This conversion runs after it, so it can
@@ -460,7 +460,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1444 / User Version 6.513
 
-        [OpusDB(1444, OpusAppVer.Opus60, 1444, OpusBuild.User)]
+        [OpusDB(1444, OpusAppVer.Opus60, 1444, OPUS.Main.OpusBuild.General)]
         public void Update1444()
         {
             // This swaps the primary key from the GUID-based name to the ID-based one. Both checks
@@ -481,7 +481,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1446 / User Version 6.513
 
-        [OpusDB(1446, OpusAppVer.Opus60, 1446, OpusBuild.All)]
+        [OpusDB(1446, OpusAppVer.Opus60, 1446, OPUS.Main.OpusBuild.General)]
         public void Update1446()
         {
             // Stored procedures are recreated in bulk here. This includes the employee and patient
@@ -509,7 +509,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1447 / User Version 6.513
 
-        [OpusDB(1447, OpusAppVer.Opus60, 1447, OpusBuild.All)]
+        [OpusDB(1447, OpusAppVer.Opus60, 1447, OPUS.Main.OpusBuild.General)]
         public void Update1447()
         {
 
@@ -519,7 +519,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1448 / User Version 6.513
 
-        [OpusDB(1448, OpusAppVer.Opus60, 1448, OpusBuild.All)]
+        [OpusDB(1448, OpusAppVer.Opus60, 1448, OPUS.Main.OpusBuild.General)]
         public void Update1448()
         {
 
@@ -533,7 +533,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Test build only. Other builds keep their VAT table unchanged.
         /// </summary>
-        [OpusDB(1449, OpusAppVer.Opus60, 1449, OpusBuild.Test)]
+        [OpusDB(1449, OpusAppVer.Opus60, 1449, OPUS.Main.OpusBuild.General)]
         public void Update1449()
         {
             int R = 0;
@@ -555,7 +555,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1451 / User Version 6.513
 
-        [OpusDB(1451, OpusAppVer.Opus60, 1451, OpusBuild.User)]
+        [OpusDB(1451, OpusAppVer.Opus60, 1451, OPUS.Main.OpusBuild.General)]
         public void Update1451()
         {
             DM.CreateIndex("CustomerActor", "IX_CustomerActor_CustomerNo");
@@ -566,7 +566,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1453 / User Version 6.513
 
-        [OpusDB(1453, OpusAppVer.Opus60, 1453, OpusBuild.All)]
+        [OpusDB(1453, OpusAppVer.Opus60, 1453, OPUS.Main.OpusBuild.General)]
         public void Update1453()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 101);
@@ -576,7 +576,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1454 / User Version 6.513
 
-        [OpusDB(1454, OpusAppVer.Opus60, 1454, OpusBuild.All)]
+        [OpusDB(1454, OpusAppVer.Opus60, 1454, OPUS.Main.OpusBuild.General)]
         public void Update1454()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "Journal", "InsuranceList_GUID")))
@@ -588,7 +588,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1455 / User Version 6.513
 
-        [OpusDB(1455, OpusAppVer.Opus60, 1455, OpusBuild.User)]
+        [OpusDB(1455, OpusAppVer.Opus60, 1455, OPUS.Main.OpusBuild.General)]
         public void Update1455()
         {
             // This runs only when the database version at the start of this upgrade run was above
@@ -603,7 +603,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1457 / User Version 6.513
 
-        [OpusDB(1457, OpusAppVer.Opus60, 1457, OpusBuild.All)]
+        [OpusDB(1457, OpusAppVer.Opus60, 1457, OPUS.Main.OpusBuild.General)]
         public void Update1457()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "Abonnement", "FaktDato3")))
@@ -625,7 +625,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1458 / User Version 6.513
 
-        [OpusDB(1458, OpusAppVer.Opus60, 1458, OpusBuild.User)]
+        [OpusDB(1458, OpusAppVer.Opus60, 1458, OPUS.Main.OpusBuild.General)]
         public void Update1458()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SePatientActor", "FreePrescriptionCardDateEnd")))
@@ -649,7 +649,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1460 / User Version 6.513
 
-        [OpusDB(1460, OpusAppVer.Opus60, 1460, OpusBuild.All)]
+        [OpusDB(1460, OpusAppVer.Opus60, 1460, OPUS.Main.OpusBuild.General)]
         public void Update1460()
         {
             int R = 0;
@@ -689,7 +689,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1461 / User Version 6.521
 
-        [OpusDB(1461, OpusAppVer.Opus60, 1461, OpusBuild.User)]
+        [OpusDB(1461, OpusAppVer.Opus60, 1461, OPUS.Main.OpusBuild.General)]
         public void Update1461()
         {
             // ObjectExist guards like this one let the step run again on a database that already
@@ -757,7 +757,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1463 / User Version 6.521
 
-        [OpusDB(1463, OpusAppVer.Opus60, 1463, OpusBuild.All)]
+        [OpusDB(1463, OpusAppVer.Opus60, 1463, OPUS.Main.OpusBuild.General)]
         public void Update1463()
         {
             int R = 0;
@@ -773,7 +773,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1464 / User Version 6.521
 
-        [OpusDB(1464, OpusAppVer.Opus60, 1464, OpusBuild.User)]
+        [OpusDB(1464, OpusAppVer.Opus60, 1464, OPUS.Main.OpusBuild.General)]
         public void Update1464()
         {
             if (!(DM.ObjectExist(ObjectType.Column, "SeDentalCareContractMessage", "ATBDemandAmount")))
@@ -790,7 +790,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1466 / User Version 6.522
 
-        [OpusDB(1466, OpusAppVer.Opus60, 1466, OpusBuild.Test)]
+        [OpusDB(1466, OpusAppVer.Opus60, 1466, OPUS.Main.OpusBuild.General)]
         public void Update1466()
         {
 
@@ -828,7 +828,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1467 / User Version 6.522
 
-        [OpusDB(1467, OpusAppVer.Opus60, 1467, OpusBuild.All)]
+        [OpusDB(1467, OpusAppVer.Opus60, 1467, OPUS.Main.OpusBuild.General)]
         public void Update1467()
         {
             int R = 0;
@@ -876,7 +876,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1468 / User Version 6.522
 
-        [OpusDB(1468, OpusAppVer.Opus60, 1468, OpusBuild.All)]
+        [OpusDB(1468, OpusAppVer.Opus60, 1468, OPUS.Main.OpusBuild.General)]
         public void Update1468()
         {
             int R = 0;
@@ -897,7 +897,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1469 / User Version 6.522
 
-        [OpusDB(1469, OpusAppVer.Opus60, 1469, OpusBuild.All)]
+        [OpusDB(1469, OpusAppVer.Opus60, 1469, OPUS.Main.OpusBuild.General)]
         public void Update1469()
         {
                 DM.CreateSP("SaveApplication");
@@ -906,7 +906,7 @@ namespace OPUS.DataAccess
 
         #region DB Version 60.1470 / User Version 6.522
 
-        [OpusDB(1470, OpusAppVer.Opus60, 1470, OpusBuild.All)]
+        [OpusDB(1470, OpusAppVer.Opus60, 1470, OPUS.Main.OpusBuild.General)]
         public void Update1470()
         {
                 DM.CreateSP("UpdateRecordTextView");

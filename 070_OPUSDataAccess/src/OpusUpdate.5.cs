@@ -166,7 +166,7 @@ namespace OPUS.DataAccess
         }
 
 		//HD OPUS6-3862
-		[OpusDB(1525, OpusAppVer.Opus62, 1525, OpusBuild.HD)]
+		[OpusDB(1525, OpusAppVer.Opus62, 1525, OPUS.Main.OpusBuild.General)]
 		public void Update1525()
 		{
 			// Add ATBAmount to SeClaimMessage
@@ -249,7 +249,7 @@ namespace OPUS.DataAccess
 			DM.CreateSP("UpdateWorkPeriod");
 		}
 
-		[OpusDB(1527, OpusAppVer.Opus62, 1527, OpusBuild.HD)]
+		[OpusDB(1527, OpusAppVer.Opus62, 1527, OPUS.Main.OpusBuild.General)]
 		public void Update1527()
 		{
 			// Add SpecialCondition to SePatientActor
@@ -274,7 +274,7 @@ namespace OPUS.DataAccess
 		}
 		
 		//HD OPUS6-3623
-		[OpusDB(1529, OpusAppVer.Opus62, 1529, OpusBuild.SP)]
+		[OpusDB(1529, OpusAppVer.Opus62, 1529, OPUS.Main.OpusBuild.General)]
 		public void Update1529()
 		{
 			Supply sup = new Supply(MSSQLDM.LoginInfo.DBCulture);
@@ -405,7 +405,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1542, OpusAppVer.Opus62, 1542, OpusBuild.HD)]
+        [OpusDB(1542, OpusAppVer.Opus62, 1542, OPUS.Main.OpusBuild.General)]
         public void Update1542()
         {
             OPUS.DataAccess.Main.MainFetcher fetcher = new MainFetcher();
@@ -556,7 +556,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.BookingConnectPageBookingGeneralBookingObjektsWithOutsiderRelations, true);
         }
 
-        [OpusDB(1552, OpusAppVer.Opus62, 1552, OpusBuild.HD)]
+        [OpusDB(1552, OpusAppVer.Opus62, 1552, OPUS.Main.OpusBuild.General)]
         public void Update1552()
         {
             OPUS.DataAccess.Main.MainFetcher fetcher = new MainFetcher();
@@ -609,7 +609,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1553, OpusAppVer.Opus62, 1553, OpusBuild.HD)]
+        [OpusDB(1553, OpusAppVer.Opus62, 1553, OPUS.Main.OpusBuild.General)]
         public void Update1553()
         {
             //Add table for SE121 if table does not exists
@@ -680,7 +680,7 @@ namespace OPUS.DataAccess
         {
         }
         #region Avgränsningar för Opus 6.2
-        [OpusDB(1558, OpusAppVer.Opus62, 1558, OpusBuild.HD)]
+        [OpusDB(1558, OpusAppVer.Opus62, 1558, OPUS.Main.OpusBuild.General)]
         public void Update1558()
         {
             //Kolla om dessa tabeller finns (Ansvar i sådant fall bör tas bort i Opus 7.0)
@@ -722,7 +722,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1560, OpusAppVer.Opus62, 1560, OpusBuild.HD)]
+        [OpusDB(1560, OpusAppVer.Opus62, 1560, OPUS.Main.OpusBuild.General)]
         public void Update1560()
         {
 

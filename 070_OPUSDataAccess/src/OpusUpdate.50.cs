@@ -1,18 +1,11 @@
 using System.Collections.Generic;
 using System;
-using OPUS.DataAccess.Deploy;
 using OPUS.DataAccess.General;
-using Opus.ConfigFile;
 using OPUS.Main;
-using OPUS.Supply;
-using OPUS.Localization;
-using OPUS.ApplicationLog;
-using OPUS.LoginInfo;
 using System.Linq;
 using OPUS.DataAccess.Main;
 using System.Security.Cryptography;
 using OPUS.DataAccess;
-using OPUS.Main.Predefined;
 
 namespace OPUS.DataAccess
 {
@@ -21,13 +14,11 @@ namespace OPUS.DataAccess
         /// <summary>
         /// DM is used for schema objects and predefined values.
         /// </summary>
-        private IDM DM { get; set; }
         /// <summary>
         /// MSSQLDM runs raw SQL and supplies the login info and culture used by Supply.
         /// </summary>
-        private MSSQLDM MSSQLDM { get; set; }
 
-        [OpusDB(2902, OpusAppVer.Opus71, 2902, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2902, OpusAppVer.Opus71, 2902, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2902()
         {
             // Supply needs both the culture and LoginInfo set before any special function is
@@ -46,7 +37,7 @@ namespace OPUS.DataAccess
             supply.CreateNewPriceListWithSjukraTaxes("0A59C942-843D-4337-A40F-0F3872B49738", "38C121D3-4E2B-4920-AE5A-3EE256D187D5", "SÌ 1.7.24", newPriceListDate, "B5664CCC-754E-4F8B-9D94-45AB804C0394");
         }
 
-        [OpusDB(2903, OpusAppVer.Opus71, 2903, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2903, OpusAppVer.Opus71, 2903, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2903()
         {
             // ExternalService holds the default URL, and each registered copy in
@@ -57,7 +48,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE RegExternalService SET URL = 'https://ws.sjukra.is/tlk/tlk.svc/basic' WHERE ExternalService_GUID = '6FC0AE7F-FB5A-4114-B416-DEE93A1152D5';");
         }
 
-        [OpusDB(2904, OpusAppVer.Opus71, 2904, OpusBuild.All)]
+        [OpusDB(2904, OpusAppVer.Opus71, 2904, OPUS.Main.OpusBuild.General)]
         public void Update2904()
         {
             // Moves treatments from one insurance GUID to another. The braces are part of the
@@ -66,7 +57,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("Update Treatment Set Insurance_Guid='{EBD17648-ADA0-4489-964D-F885AF3898CA}' Where Insurance_Guid='{7D1824E4-61B9-4E74-9267-4395F3062136}'");
         }
 
-        [OpusDB(2905, OpusAppVer.Opus71, 2905, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2905, OpusAppVer.Opus71, 2905, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2905()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture);
@@ -90,7 +81,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2907, OpusAppVer.Opus71, 2907, OpusBuild.All)]
+        [OpusDB(2907, OpusAppVer.Opus71, 2907, OPUS.Main.OpusBuild.General)]
         public void Update2907()
         {
             //' Remove nonexisting feature
@@ -100,20 +91,20 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("DELETE FROM PermissionEntity WHERE PermissionEntityID = 82;");
         }
 
-        [OpusDB(2908, OpusAppVer.Opus71, 2908, OpusBuild.All)]
+        [OpusDB(2908, OpusAppVer.Opus71, 2908, OPUS.Main.OpusBuild.General)]
         public void Update2908()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 224, true);
         }
 
-        [OpusDB(2909, OpusAppVer.Opus71, 2909, OpusBuild.All)]
+        [OpusDB(2909, OpusAppVer.Opus71, 2909, OPUS.Main.OpusBuild.General)]
         public void Update2909()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 225, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 437, true);
         }
 
-        [OpusDB(2911, OpusAppVer.Opus71, 2911, OpusBuild.All)]
+        [OpusDB(2911, OpusAppVer.Opus71, 2911, OPUS.Main.OpusBuild.General)]
         public void Update2911()
         {
             // Each column is added only when it is missing, so the step can run again without
@@ -141,24 +132,24 @@ namespace OPUS.DataAccess
             DM.CreateView("RecordTextView");
         }
 
-        [OpusDB(2912, OpusAppVer.Opus71, 2912, OpusBuild.All)]
+        [OpusDB(2912, OpusAppVer.Opus71, 2912, OPUS.Main.OpusBuild.General)]
         public void Update2912()
         {
             // Changes only setting row 437, which Update2909 added.
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE Setting SET SettingCode = 45 WHERE SettingID = 437; "); //OPUS-1945
         }
 
-        [OpusDB(2913, OpusAppVer.Opus71, 2913, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2913, OpusAppVer.Opus71, 2913, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2913()
         {
         }
 
-        [OpusDB(2914, OpusAppVer.Opus71, 2914, OpusBuild.All)]
+        [OpusDB(2914, OpusAppVer.Opus71, 2914, OPUS.Main.OpusBuild.General)]
         public void Update2914()
         {
         }
 
-        [OpusDB(2915, OpusAppVer.Opus71, 2915, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2915, OpusAppVer.Opus71, 2915, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2915()
         {
             // Repeats the two URL updates from Update2903. They are plain SETs, so running them
@@ -166,7 +157,7 @@ namespace OPUS.DataAccess
             Update2903(); //Update RegExternalService
         }
 
-        [OpusDB(2916, OpusAppVer.Opus71, 2916, OpusBuild.Debug | OpusBuild.Release)] //OPUS-1758
+        [OpusDB(2916, OpusAppVer.Opus71, 2916, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)] //OPUS-1758
         public void Update2916()
         {
             // Tables are created only when they are absent.
@@ -188,13 +179,13 @@ namespace OPUS.DataAccess
         }
 
         //OPUS-1826
-        [OpusDB(2917, OpusAppVer.Opus71, 2917, OpusBuild.All)]
+        [OpusDB(2917, OpusAppVer.Opus71, 2917, OPUS.Main.OpusBuild.General)]
         public void Update2917()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
         }
 
-        [OpusDB(2918, OpusAppVer.Opus71, 2918, OpusBuild.All)] //OPUS-1789
+        [OpusDB(2918, OpusAppVer.Opus71, 2918, OPUS.Main.OpusBuild.General)] //OPUS-1789
         public void Update2918()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CustomerActor", "EHFReference"))
@@ -231,14 +222,14 @@ namespace OPUS.DataAccess
         }
 
         //OPUS-1642 
-        [OpusDB(2919, OpusAppVer.Opus71, 2919, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2919, OpusAppVer.Opus71, 2919, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2919()
         {
             // Runs Update2905 again. Its price list guards stop duplicates.
             Update2905();
         }
 
-        [OpusDB(2920, OpusAppVer.Opus71, 2920, OpusBuild.Release)] //OPUS-1601
+        [OpusDB(2920, OpusAppVer.Opus71, 2920, OPUS.Main.OpusBuild.General)] //OPUS-1601
         public void Update2920()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CountyActor", "IncludeHsaID"))
@@ -252,7 +243,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectCustomer");
         }
 
-        [OpusDB(2921, OpusAppVer.Opus71, 2921, OpusBuild.All)]
+        [OpusDB(2921, OpusAppVer.Opus71, 2921, OPUS.Main.OpusBuild.General)]
         public void Update2921()
         {
             DM.CreateSP("SelectGhostBookingDynamic");
@@ -260,13 +251,13 @@ namespace OPUS.DataAccess
         }
 
         //OPUS-1642 and some 1789
-        [OpusDB(2922, OpusAppVer.Opus71, 2922, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2922, OpusAppVer.Opus71, 2922, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2922()
         {
         }
 
         //OPUS-1804
-        [OpusDB(2923, OpusAppVer.Opus71, 2923, OpusBuild.All)]
+        [OpusDB(2923, OpusAppVer.Opus71, 2923, OPUS.Main.OpusBuild.General)]
         public void Update2923()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PayTerminalPhysical", "APIKey"))
@@ -280,17 +271,17 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePayTerminalPhysical");
         }
 
-        [OpusDB(2924, OpusAppVer.Opus71, 2924, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2924, OpusAppVer.Opus71, 2924, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2924()
         {
         }
 
-        [OpusDB(2925, OpusAppVer.Opus71, 2925, OpusBuild.All)]
+        [OpusDB(2925, OpusAppVer.Opus71, 2925, OPUS.Main.OpusBuild.General)]
         public void Update2925()
         {
         }
 
-        [OpusDB(2926, OpusAppVer.Opus71, 2926, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2926, OpusAppVer.Opus71, 2926, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2926()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture);
@@ -303,7 +294,7 @@ namespace OPUS.DataAccess
         }
 
         //OPUS-1806 fix update 2923 (this wasn't supposed to be called)
-        [OpusDB(2927, OpusAppVer.Opus71, 2927, OpusBuild.All)]
+        [OpusDB(2927, OpusAppVer.Opus71, 2927, OPUS.Main.OpusBuild.General)]
         public void Update2927()
         {
             // Drops the APIKey column added by Update2923 if it exists. The PayTerminalPhysical
@@ -320,13 +311,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePayTerminalLogical");
         }
 
-        [OpusDB(2928, OpusAppVer.Opus71, 2928, OpusBuild.Debug | OpusBuild.Release)] //OPUS-2023
+        [OpusDB(2928, OpusAppVer.Opus71, 2928, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)] //OPUS-2023
         public void Update2928()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 229, true);
         }
 
-        [OpusDB(2929, OpusAppVer.Opus71, 2929, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2929, OpusAppVer.Opus71, 2929, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2929()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture);
@@ -337,20 +328,20 @@ namespace OPUS.DataAccess
             supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.Update);
         }
 
-        [OpusDB(2930, OpusAppVer.Opus71, 2930, OpusBuild.SystemTest)]
+        [OpusDB(2930, OpusAppVer.Opus71, 2930, OPUS.Main.OpusBuild.General)]
         public void Update2930()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 438, true);
         }
 
-        [OpusDB(2933, OpusAppVer.Opus71, 2933, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2933, OpusAppVer.Opus71, 2933, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2933()
         {
             // Applies predefined entity 229 again through Update2928.
             Update2928();
         }
 
-        [OpusDB(2934, OpusAppVer.Opus71, 2934, OpusBuild.SystemTest)]
+        [OpusDB(2934, OpusAppVer.Opus71, 2934, OPUS.Main.OpusBuild.General)]
         public void Update2934()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Certificate", "AuthorizationURL"))
@@ -376,7 +367,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 228, true);
         }
 
-        [OpusDB(2935, OpusAppVer.Opus71, 2935, OpusBuild.All)]
+        [OpusDB(2935, OpusAppVer.Opus71, 2935, OPUS.Main.OpusBuild.General)]
         public void Update2935()
         {
             // LoginInfo is set before the services are added.
@@ -387,13 +378,13 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 220, true);
         }
 
-        [OpusDB(2936, OpusAppVer.Opus71, 2936, OpusBuild.All)]
+        [OpusDB(2936, OpusAppVer.Opus71, 2936, OPUS.Main.OpusBuild.General)]
         public void Update2936()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"], 121, true);
         }
 
-        [OpusDB(2937, OpusAppVer.Opus71, 2937, OpusBuild.SystemTest)]
+        [OpusDB(2937, OpusAppVer.Opus71, 2937, OPUS.Main.OpusBuild.General)]
         public void Update2937()
         {
             if (!DM.ObjectExist(ObjectType.Table, "PRIVILIXServiceError", "PRIVILIXServiceError"))
@@ -402,7 +393,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2938, OpusAppVer.Opus71, 2938, OpusBuild.Debug | OpusBuild.Release)] //OPUS-2027
+        [OpusDB(2938, OpusAppVer.Opus71, 2938, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)] //OPUS-2027
         public void Update2938()
         {
             // Removes these specific rate rows by GUID. GUIDs that are already gone are skipped
@@ -428,7 +419,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent(sql);
         }
 
-        [OpusDB(2939, OpusAppVer.Opus71, 2939, OpusBuild.All)] //Change internal payment system
+        [OpusDB(2939, OpusAppVer.Opus71, 2939, OPUS.Main.OpusBuild.General)] //Change internal payment system
         public void Update2939()
         {
             //OPUS-2000 
@@ -438,14 +429,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2940, OpusAppVer.Opus71, 2940, OpusBuild.Debug | OpusBuild.Release)] //OPUS-1642 hotfigfixing
+        [OpusDB(2940, OpusAppVer.Opus71, 2940, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)] //OPUS-1642 hotfigfixing
         public void Update2940()
         {
             // Runs the delete-and-refresh sequence of Update2929 again.
             Update2929();
         }
 
-        [OpusDB(2941, OpusAppVer.Opus71, 2941, OpusBuild.All)]
+        [OpusDB(2941, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General)]
         public void Update2941()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MainActor", "AddressProtection"))
@@ -472,7 +463,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 232, true);
         }
 
-        [OpusDB(2942, OpusAppVer.Opus71, 2942, OpusBuild.Release)] //OPUS-2039
+        [OpusDB(2942, OpusAppVer.Opus71, 2942, OPUS.Main.OpusBuild.General)] //OPUS-2039
         public void Update2942()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
@@ -487,13 +478,13 @@ namespace OPUS.DataAccess
             supply.AdjustAfterUpdateOfFkPriceList(procedureIDs, 2025, priceListGuid);
         }
 
-        [OpusDB(2943, OpusAppVer.Opus71, 2943, OpusBuild.All)] //OPUS-2046
+        [OpusDB(2943, OpusAppVer.Opus71, 2943, OPUS.Main.OpusBuild.General)] //OPUS-2046
         public void Update2943()
         {
             DM.UpdateField("CAT", "ResearchNumber");
         }
 
-        [OpusDB(2944, OpusAppVer.Opus71, 2944, OpusBuild.Release)]
+        [OpusDB(2944, OpusAppVer.Opus71, 2944, OPUS.Main.OpusBuild.General)]
         public void Update2944()
         {
             string sql = "UPDATE ExternalService SET DisplayFields = 33284 WHERE ExternalServiceGUID = 'E1F2897D-78A7-4B93-852D-34E79EBCF344'";
@@ -501,14 +492,14 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent(sql);
         }
 
-        [OpusDB(2945, OpusAppVer.Opus71, 2945, OpusBuild.SystemTest)] //Fix update 2930
+        [OpusDB(2945, OpusAppVer.Opus71, 2945, OPUS.Main.OpusBuild.General)] //Fix update 2930
         public void Update2945()
         {
             // Applies setting 438 again through Update2930.
             Update2930();
         }
 
-        [OpusDB(2946, OpusAppVer.Opus71, 2946, OpusBuild.All)]
+        [OpusDB(2946, OpusAppVer.Opus71, 2946, OPUS.Main.OpusBuild.General)]
         public void Update2946() //OPUS-1955
         {
             // SQL Server will not alter a column while an index depends on it. This index is
@@ -540,7 +531,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2947, OpusAppVer.Opus71, 2947, OpusBuild.SystemTest)]
+        [OpusDB(2947, OpusAppVer.Opus71, 2947, OPUS.Main.OpusBuild.General)]
         public void Update2947()
         {
             // The predefined entity must exist before Permission rows can refer to it.
@@ -558,7 +549,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent(sql);
         }
 
-        [OpusDB(2949, OpusAppVer.Opus71, 2949, OpusBuild.All)]
+        [OpusDB(2949, OpusAppVer.Opus71, 2949, OPUS.Main.OpusBuild.General)]
         public void Update2949() //OPUS-2068
         {
             // Password is altered only where the column exists.
@@ -576,12 +567,12 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateExternalUser");
         }
 
-        [OpusDB(2950, OpusAppVer.Opus71, 2950, OpusBuild.All)]
+        [OpusDB(2950, OpusAppVer.Opus71, 2950, OPUS.Main.OpusBuild.General)]
         public void Update2950()
         {
         }
 
-        [OpusDB(2951, OpusAppVer.Opus71, 2951, OpusBuild.Debug | OpusBuild.Release)]
+        [OpusDB(2951, OpusAppVer.Opus71, 2951, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public void Update2951()
         {
             Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture);
@@ -604,20 +595,20 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2957, OpusAppVer.Opus71, 2957, OpusBuild.SystemTest)]
+        [OpusDB(2957, OpusAppVer.Opus71, 2957, OPUS.Main.OpusBuild.General)]
         public void Update2957()
         {
             DM.CreateSP("InsertPatientNo");
         }
 
-        [OpusDB(2958, OpusAppVer.Opus71, 2958, OpusBuild.All)]
+        [OpusDB(2958, OpusAppVer.Opus71, 2958, OPUS.Main.OpusBuild.General)]
         public void Update2958()
         {
             DM.CreateSP("SelectWorkPeriodDynamic");
             DM.CreateSP("SelectWorkPeriodDynamicCallcenter");
         }
 
-        [OpusDB(2959, OpusAppVer.Opus71, 2959, OpusBuild.SystemTest)]
+        [OpusDB(2959, OpusAppVer.Opus71, 2959, OPUS.Main.OpusBuild.General)]
         public void Update2959()
         {
             // The column has to exist before the UPDATE below can fill it.
@@ -631,7 +622,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE AnnouncementArea SET NewChildsToEmployee_ID = (SELECT NewChildsToemployee_ID FROM AnnouncementSetting WHERE AnnouncementArea.AnnouncementSetting_ID = AnnouncementSetting.AnnouncementSettingID)");
         }
 
-        [OpusDB(2960, OpusAppVer.Opus71, 2960, OpusBuild.All)]
+        [OpusDB(2960, OpusAppVer.Opus71, 2960, OPUS.Main.OpusBuild.General)]
         public void Update2960() //OPUS-2069
         {
             // Only rows of TerminalType 8 with status D@4 are changed, so rerunning has no further
@@ -639,7 +630,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQLWithDBEvent("UPDATE CAT SET Status = 'DA1' WHERE TerminalType = 8 AND Status = 'D@4'");
         }
 
-        [OpusDB(2961, OpusAppVer.Opus71, 2961, OpusBuild.All)]
+        [OpusDB(2961, OpusAppVer.Opus71, 2961, OPUS.Main.OpusBuild.General)]
         public void Update2961() //OPUS-2091
         {
             DM.UpdateField("Announcement", "Reason1");
@@ -675,14 +666,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2962, OpusAppVer.Opus71, 2962, OpusBuild.All)]
+        [OpusDB(2962, OpusAppVer.Opus71, 2962, OPUS.Main.OpusBuild.General)]
         public void Update2962()
         {
             DM.CreateSP("SelectWorkPeriodList");
             DM.CreateSP("SelectWorkPeriodListCallcenter");
         }
 
-        [OpusDB(2963, OpusAppVer.Opus71, 2963, OpusBuild.All)] //PAYONE kassesystem
+        [OpusDB(2963, OpusAppVer.Opus71, 2963, OPUS.Main.OpusBuild.General)] //PAYONE kassesystem
         public void Update2963()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PayTerminalPhysical", "ExtraID")) 
@@ -695,13 +686,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePayTerminalPhysical");
         }
 
-        [OpusDB(2964, OpusAppVer.Opus71, 2964, OpusBuild.All)]
+        [OpusDB(2964, OpusAppVer.Opus71, 2964, OPUS.Main.OpusBuild.General)]
         public void Update2964()
         {
         }
 
         //OPUS-2092
-        [OpusDB(2970, OpusAppVer.Opus71, 2970, OpusBuild.All)]
+        [OpusDB(2970, OpusAppVer.Opus71, 2970, OPUS.Main.OpusBuild.General)]
         public void Update2970()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Announcement", "AddressProtection"))
@@ -710,7 +701,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(2971, OpusAppVer.Opus71, 2971, OpusBuild.All)]
+        [OpusDB(2971, OpusAppVer.Opus71, 2971, OPUS.Main.OpusBuild.General)]
         public void Update2971()
         {
             if (!DM.ObjectExist(ObjectType.Table, "JrOriginalText", "JrOriginalText"))
@@ -720,7 +711,7 @@ namespace OPUS.DataAccess
         }
 
         //OPUS-2082 and others
-        [OpusDB(2972, OpusAppVer.Opus71, 2972, OpusBuild.All)]
+        [OpusDB(2972, OpusAppVer.Opus71, 2972, OPUS.Main.OpusBuild.General)]
         public void Update2972()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EconomySettingActor", "AutogenHygien"))
@@ -747,7 +738,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateEnterprise"); //Модификация на SP
         }
 
-        [OpusDB(2973, OpusAppVer.Opus71, 2973, OpusBuild.All)]
+        [OpusDB(2973, OpusAppVer.Opus71, 2973, OPUS.Main.OpusBuild.General)]
         public void Update2973()
         {
             if (!DM.ObjectExist(ObjectType.Column, "BookingModelObject", "AutoInvoice"))

@@ -14,19 +14,6 @@ namespace OPUS.DataAccess
         /// The getter casts DM, so using this property throws InvalidCastException when DM is not
         /// an MSSQLDM. Raw SQL steps rely on this SQL Server manager.
         /// </summary>
-        private MSSQLDM MSSQLDM
-        {
-            get
-            {
-                return (MSSQLDM)DM;
-            }
-            set
-            {
-                // The setter writes the backing field that DM reads, so the getter returns
-                // whatever was assigned here, cast to MSSQLDM.
-                _objDM = value;
-            }
-        }
         #endregion
         #region Methods
 
@@ -69,7 +56,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 241, true);
         }
 
-        [OpusDB(3060, OpusAppVer.Opus71, 3060, OpusBuild.B64)]
+        [OpusDB(3060, OpusAppVer.Opus71, 3060, OPUS.Main.OpusBuild.General)]
         public void Update3060()
         {
         }
@@ -132,7 +119,7 @@ namespace OPUS.DataAccess
             DM.CreateView("PatientNormalized"); // Normalized patient names for improved search functionality
         }
 
-        [OpusDB(3068, OpusAppVer.Opus71, 3068, OpusBuild.B64)] // Update Utskrifter table for printouts and certificates // No longer used in OPUS 7
+        [OpusDB(3068, OpusAppVer.Opus71, 3068, OPUS.Main.OpusBuild.General)] // Update Utskrifter table for printouts and certificates // No longer used in OPUS 7
         public void Update3068()
         {
         }
@@ -142,7 +129,7 @@ namespace OPUS.DataAccess
         {
         }
 
-        [OpusDB(3070, OpusAppVer.Opus71, 3070, OpusBuild.B64)] //ÍST Ekki
+        [OpusDB(3070, OpusAppVer.Opus71, 3070, OPUS.Main.OpusBuild.General)] //ÍST Ekki
         public void Update3070()
         {
             // Insert new price for 3.0 and 3.5 list
@@ -193,7 +180,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             #endregion
         }
 
-        [OpusDB(3076, OpusAppVer.Opus71, 3076, OpusBuild.B8)] // SeCoreLib
+        [OpusDB(3076, OpusAppVer.Opus71, 3076, OPUS.Main.OpusBuild.General)] // SeCoreLib
         public void Update3076()
         {
             if (DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "TreatmentPerformed") == false)
@@ -275,7 +262,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             objSupply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.BothUpdateWithoutStructuralChanges);
         }
 
-        [OpusDB(3082, OpusAppVer.Opus71, 3082, OpusBuild.B4)]
+        [OpusDB(3082, OpusAppVer.Opus71, 3082, OPUS.Main.OpusBuild.General)]
         public void Update3082()
         {
             if (DM.ObjectExist(ObjectType.Column, "NoPatientActor", "ReservedFromDataExport") == false)
@@ -335,7 +322,7 @@ IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-
             DM.CreateSP("InsertEmployee");
         }
 
-        [OpusDB(3088, OpusAppVer.Opus71, 3088, OpusBuild.B4)]//NO PATIENT DOCUMENT
+        [OpusDB(3088, OpusAppVer.Opus71, 3088, OPUS.Main.OpusBuild.General)]//NO PATIENT DOCUMENT
         public void Update3088()
         {
             if (DM.ObjectExist(ObjectType.Table, "NoPatientEeaDocument", "NoPatientEeaDocument") == false)
@@ -458,7 +445,7 @@ IF NOT EXISTS (SELECT 1 FROM InsuranceProvider WHERE InsuranceProviderID = 2)
             DM.UpdateField("Insurance", "Description");
         }
 
-        [OpusDB(3093, OpusAppVer.Opus71, 3093, OpusBuild.B4)] // Foreign healthcard lookup REST + Maskinporten added.
+        [OpusDB(3093, OpusAppVer.Opus71, 3093, OPUS.Main.OpusBuild.General)] // Foreign healthcard lookup REST + Maskinporten added.
         public void Update3093()
         {
             OPUS.DataAccess.Main.ExternalServiceModifier objExtMod = new OPUS.DataAccess.Main.ExternalServiceModifier();
@@ -539,7 +526,7 @@ IF NOT EXISTS (SELECT 1 FROM InsuranceProvider WHERE InsuranceProviderID = 2)
         /// where both columns are still NULL are touched, so running it again changes nothing.
         /// Guardians whose sex is neither 1 nor 2 are left as they are.
         /// </summary>
-        [OpusDB(3097, OpusAppVer.Opus71, 3097, OpusBuild.B4)]
+        [OpusDB(3097, OpusAppVer.Opus71, 3097, OPUS.Main.OpusBuild.General)]
         public void Update3097()
         {
             //One-time backfill of existing data: single-guardian (sole-guardian) patients
@@ -587,7 +574,7 @@ WHERE p.ParentalResponsibilityType = 1
         /// the stored value still equals the exact old test address. Any other value is left
         /// untouched, and a rerun matches no rows.
         /// </summary>
-        [OpusDB(3099, OpusAppVer.Opus71, 3099, OpusBuild.B4)] // HPR: flip default external service URLs from the test API to production.
+        [OpusDB(3099, OpusAppVer.Opus71, 3099, OPUS.Main.OpusBuild.General)] // HPR: flip default external service URLs from the test API to production.
         public void Update3099()
         {
             // Repoint the seeded defaults. Guarded on the exact old test values so a

@@ -17,13 +17,13 @@ namespace OPUS.DataAccess
         /// Each step is tagged with its database version and application version; the method name
         /// suffix repeats the version number, so keep the two in step when adding a new one.
         /// </summary>
-        [OpusDB(255, OpusAppVer.Opus51, 255, OpusBuild.v32767)]
+        [OpusDB(255, OpusAppVer.Opus51, 255, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_255()
         {
             DM.CreateField("Helse", "H48");
         }
 
-        [OpusDB(256, OpusAppVer.Opus51, 256, OpusBuild.v32767)]
+        [OpusDB(256, OpusAppVer.Opus51, 256, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_256()
         {
             DM.CreateField("Helse", "Slettet");
@@ -33,17 +33,17 @@ namespace OPUS.DataAccess
         /// Empty steps still hold their version number in the sequence, so removing one would leave
         /// a gap between neighbouring numbers.
         /// </summary>
-        [OpusDB(257, OpusAppVer.Opus51, 257, OpusBuild.v32767)]
+        [OpusDB(257, OpusAppVer.Opus51, 257, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_257()
         {
         }
 
-        [OpusDB(258, OpusAppVer.Opus51, 258, OpusBuild.v32767)]
+        [OpusDB(258, OpusAppVer.Opus51, 258, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_258()
         {
         }
 
-        [OpusDB(259, OpusAppVer.Opus51, 259, OpusBuild.v32767)]
+        [OpusDB(259, OpusAppVer.Opus51, 259, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_259()
         {
             // Trygderefusjon SK og SM
@@ -63,7 +63,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(260, OpusAppVer.Opus51, 260, OpusBuild.v32767)]
+        [OpusDB(260, OpusAppVer.Opus51, 260, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_260()
         {
             // Covers rows 0 to 18, nineteen Varighet columns in all, matching the highest row
@@ -74,29 +74,29 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(261, OpusAppVer.Opus51, 261, OpusBuild.v32767)]
+        [OpusDB(261, OpusAppVer.Opus51, 261, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_261()
         {
             DM.CreateField("SePrerequest", "Apikal");
         }
 
-        [OpusDB(262, OpusAppVer.Opus51, 262, OpusBuild.v32767)]
+        [OpusDB(262, OpusAppVer.Opus51, 262, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_262()
         {
             DM.CreateTable("TKassen");
         }
 
-        [OpusDB(263, OpusAppVer.Opus51, 263, OpusBuild.v32767)]
+        [OpusDB(263, OpusAppVer.Opus51, 263, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_263()
         {
         }
 
-        [OpusDB(264, OpusAppVer.Opus51, 264, OpusBuild.v32767)]
+        [OpusDB(264, OpusAppVer.Opus51, 264, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_264()
         {
         }
 
-        [OpusDB(265, OpusAppVer.Opus51, 265, OpusBuild.v32767)]
+        [OpusDB(265, OpusAppVer.Opus51, 265, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_265()
         {
             // Helse - Pasient +/-
@@ -104,12 +104,12 @@ namespace OPUS.DataAccess
             DM.CreateTable("NOTakster");
         }
 
-        [OpusDB(266, OpusAppVer.Opus51, 266, OpusBuild.v32767)]
+        [OpusDB(266, OpusAppVer.Opus51, 266, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_266()
         {
         }
 
-        [OpusDB(267, OpusAppVer.Opus51, 267, OpusBuild.v32767)]
+        [OpusDB(267, OpusAppVer.Opus51, 267, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_267()
         {
             // For å kunne angi vedtak i Arkiv (J1) og evt. tillegg
@@ -121,7 +121,7 @@ namespace OPUS.DataAccess
             DM.CreateField("kjoBehAvtale", "TilleggBel");
         }
 
-        [OpusDB(268, OpusAppVer.Opus51, 268, OpusBuild.v32767)]
+        [OpusDB(268, OpusAppVer.Opus51, 268, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_268()
         {
             //
@@ -132,21 +132,21 @@ namespace OPUS.DataAccess
             DM.CreateTable("SMSSettings");
         }
 
-        [OpusDB(269, OpusAppVer.Opus51, 269, OpusBuild.v32767)]
+        [OpusDB(269, OpusAppVer.Opus51, 269, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_269()
         {
             DM.CreateField("NOTakster", "OffHonEgen");
             DM.CreateField("NOTakster", "OffHon2Egen");
         }
 
-        [OpusDB(270, OpusAppVer.Opus51, 270, OpusBuild.v32767)]
+        [OpusDB(270, OpusAppVer.Opus51, 270, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_270()
         {
             DM.CreateField("NOTakster", "OffHonTime");
             DM.CreateField("NOTakster", "OffHon2Time");
         }
 
-        [OpusDB(271, OpusAppVer.Opus51, 271, OpusBuild.v32767)]
+        [OpusDB(271, OpusAppVer.Opus51, 271, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_271()
         {
             //
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("SMSReply");
         }
 
-        [OpusDB(272, OpusAppVer.Opus51, 272, OpusBuild.v32767)]
+        [OpusDB(272, OpusAppVer.Opus51, 272, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_272()
         {
             // Requests Hon and Ref for rows 0 to 18 again, including 14 to 18 which step 259
@@ -168,7 +168,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(273, OpusAppVer.Opus51, 273, OpusBuild.v32767)]
+        [OpusDB(273, OpusAppVer.Opus51, 273, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_273()
         {
             //
@@ -177,18 +177,18 @@ namespace OPUS.DataAccess
             DM.CreateField("SMSSettings", "ProcessResult");
         }
 
-        [OpusDB(274, OpusAppVer.Opus51, 274, OpusBuild.v32767)]
+        [OpusDB(274, OpusAppVer.Opus51, 274, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_274()
         {
         }
 
-        [OpusDB(275, OpusAppVer.Opus51, 275, OpusBuild.v32767)]
+        [OpusDB(275, OpusAppVer.Opus51, 275, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_275()
         {
             DM.CreateField("Journal", "OrgKode");
         }
 
-        [OpusDB(276, OpusAppVer.Opus51, 276, OpusBuild.v32767)]
+        [OpusDB(276, OpusAppVer.Opus51, 276, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_276()
         {
             //
@@ -201,7 +201,7 @@ namespace OPUS.DataAccess
             DM.CreateField("rptFiKela", "Signature_ID");
         }
 
-        [OpusDB(277, OpusAppVer.Opus51, 277, OpusBuild.v32767)]
+        [OpusDB(277, OpusAppVer.Opus51, 277, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_277()
         {
             //
@@ -210,7 +210,7 @@ namespace OPUS.DataAccess
             DM.CreateField("Worker", "AppDuration");
         }
 
-        [OpusDB(278, OpusAppVer.Opus51, 278, OpusBuild.v32767)]
+        [OpusDB(278, OpusAppVer.Opus51, 278, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_278()
         {
             //
@@ -219,7 +219,7 @@ namespace OPUS.DataAccess
             DM.CreateField("Journal", "FkHonTime");
         }
 
-        [OpusDB(279, OpusAppVer.Opus51, 279, OpusBuild.v32767)]
+        [OpusDB(279, OpusAppVer.Opus51, 279, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_279()
         {
             //
@@ -229,7 +229,7 @@ namespace OPUS.DataAccess
             DM.CreateField("Company", "DKIkkemottHon");
         }
 
-        [OpusDB(280, OpusAppVer.Opus51, 280, OpusBuild.v32767)]
+        [OpusDB(280, OpusAppVer.Opus51, 280, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_280()
         {
             //
@@ -238,26 +238,26 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("ALTER TABLE Journal ALTER COLUMN Fordeling NVARCHAR(2)");
         }
 
-        [OpusDB(281, OpusAppVer.Opus51, 281, OpusBuild.v32767)]
+        [OpusDB(281, OpusAppVer.Opus51, 281, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_281()
         {
             DM.CreateField("kjoBehAvtale", "StonadTidligere");
         }
 
-        [OpusDB(282, OpusAppVer.Opus51, 282, OpusBuild.v32767)]
+        [OpusDB(282, OpusAppVer.Opus51, 282, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_282()
         {
         }
 
 
-        [OpusDB(283, OpusAppVer.Opus51, 283, OpusBuild.v32767)]
+        [OpusDB(283, OpusAppVer.Opus51, 283, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_283()
         {
             DM.CreateField("Company", "CATTermID");
         }
 
 
-        [OpusDB(284, OpusAppVer.Opus51, 284, OpusBuild.v32767)]
+        [OpusDB(284, OpusAppVer.Opus51, 284, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_284()
         {
             // For å vedlikeholde meldinger
@@ -267,12 +267,12 @@ namespace OPUS.DataAccess
             DM.CreateTable("CustomerHistory");
         }
 
-        [OpusDB(285, OpusAppVer.Opus51, 285, OpusBuild.v32767)]
+        [OpusDB(285, OpusAppVer.Opus51, 285, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_285()
         {
         }
 
-        [OpusDB(286, OpusAppVer.Opus51, 286, OpusBuild.v32767)]
+        [OpusDB(286, OpusAppVer.Opus51, 286, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_286()
         {
             // For å sjekke på Trygdesøknad
@@ -281,7 +281,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("TSoknad");
         }
 
-        [OpusDB(287, OpusAppVer.Opus51, 287, OpusBuild.v32767)]
+        [OpusDB(287, OpusAppVer.Opus51, 287, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_287()
         {
             //Endring fra Skriftfeil ved tekster : Påminelse - recall
@@ -289,7 +289,7 @@ namespace OPUS.DataAccess
                 "Update rptTekster set TypeTekst = 'Påminnelse - recall' where TypeTekst = 'Påminelse - recall' AND Type = 460");
         }
 
-        [OpusDB(288, OpusAppVer.Opus51, 288, OpusBuild.v32767)]
+        [OpusDB(288, OpusAppVer.Opus51, 288, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_288()
         {
             //For å logge hvilke klinikker som er knyttet til brukeren
@@ -300,7 +300,7 @@ namespace OPUS.DataAccess
             DM.CreateField("Pasient", "VIP");
         }
 
-        [OpusDB(289, OpusAppVer.Opus51, 289, OpusBuild.v32767)]
+        [OpusDB(289, OpusAppVer.Opus51, 289, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_289()
         {
             //Lagrer ned kariesrisiko for pasienten som sist ble vurdert for å vise på start-grafikken
@@ -310,14 +310,14 @@ namespace OPUS.DataAccess
             DM.CreateField("Pasient", "LastGeneralRisk");
         }
 
-        [OpusDB(290, OpusAppVer.Opus51, 290, OpusBuild.v32767)]
+        [OpusDB(290, OpusAppVer.Opus51, 290, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_290()
         {
             // For å angi honorarfordeling mellom 2 behandlere
             DM.CreateField("NOTakster", "Fordeling");
         }
 
-        [OpusDB(291, OpusAppVer.Opus51, 291, OpusBuild.v32767)]
+        [OpusDB(291, OpusAppVer.Opus51, 291, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_291()
         {
             //Endrer til real for å kun ha en datatype for å angi prosjektstatus 
@@ -338,7 +338,7 @@ namespace OPUS.DataAccess
             DM.CreateField("kjoKlinisk", "PasientVane7");
         }
 
-        [OpusDB(292, OpusAppVer.Opus51, 292, OpusBuild.v32767)]
+        [OpusDB(292, OpusAppVer.Opus51, 292, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_292()
         {
             //For å angi grensetid og grensetid varsel
@@ -349,7 +349,7 @@ namespace OPUS.DataAccess
             DM.CreateTable("SMSService");
         }
 
-        [OpusDB(293, OpusAppVer.Opus51, 293, OpusBuild.v32767)]
+        [OpusDB(293, OpusAppVer.Opus51, 293, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_293()
         {
             //Endring fra 144 - Legger til felter i utskrifter tabellen knyttet til tilpasningsoppsett av resepter
@@ -360,14 +360,14 @@ namespace OPUS.DataAccess
             DM.CreateField("Utskrifter", "PrescrQuantityText");
         }
 
-        [OpusDB(294, OpusAppVer.Opus51, 294, OpusBuild.v32767)]
+        [OpusDB(294, OpusAppVer.Opus51, 294, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_294()
         {
             //Endring fra 146
             DM.CreateField("AccountingSystem", "CompanyName");
         }
 
-        [OpusDB(295, OpusAppVer.Opus51, 295, OpusBuild.v32767)]
+        [OpusDB(295, OpusAppVer.Opus51, 295, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_295()
         {
             //Endring fra 148 - fra 5.1.3 til 5.1.4 og ny struktur
@@ -376,26 +376,26 @@ namespace OPUS.DataAccess
             DM.CreateField("SMSSettings", "DontCountWeekdays");
         }
 
-        [OpusDB(296, OpusAppVer.Opus51, 296, OpusBuild.v32767)]
+        [OpusDB(296, OpusAppVer.Opus51, 296, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_296()
         {
             //Endring fra 150 - For lagring av filnavn til valgt bilde
             DM.CreateField("kjoBilder", "Filnavn");
         }
 
-        [OpusDB(297, OpusAppVer.Opus51, 297, OpusBuild.v32767)]
+        [OpusDB(297, OpusAppVer.Opus51, 297, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_297()
         {
         }
 
-        [OpusDB(298, OpusAppVer.Opus51, 298, OpusBuild.v32767)]
+        [OpusDB(298, OpusAppVer.Opus51, 298, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_298()
         {
             //Endring fra 156 - For å revurdere oppgjør 
             DM.CreateTable("lnkInvoicePaymentRecordJrRestored");
         }
 
-        [OpusDB(299, OpusAppVer.Opus51, 299, OpusBuild.v32767)]
+        [OpusDB(299, OpusAppVer.Opus51, 299, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_299()
         {
             //Endring fra 158
@@ -405,7 +405,7 @@ namespace OPUS.DataAccess
             DM.CreateIndex("Journal", "IX_Journal_EcoExport_ID");
         }
 
-        [OpusDB(300, OpusAppVer.Opus51, 300, OpusBuild.v32767)]
+        [OpusDB(300, OpusAppVer.Opus51, 300, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_300()
         {
             //Endring fra 160 - For EDI/Edifact
@@ -417,14 +417,14 @@ namespace OPUS.DataAccess
             DM.CreateField("Pasient", "EdifactLocationId");
         }
 
-        [OpusDB(301, OpusAppVer.Opus51, 301, OpusBuild.v32767)]
+        [OpusDB(301, OpusAppVer.Opus51, 301, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_301()
         {
             //Endring fra 162 - For å gruppere servicepermissions
             DM.CreateField("Worker", "UserFlag");
         }
 
-        [OpusDB(302, OpusAppVer.Opus51, 302, OpusBuild.v32767)]
+        [OpusDB(302, OpusAppVer.Opus51, 302, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_302()
         {
             //Endring fra 165
@@ -434,21 +434,21 @@ namespace OPUS.DataAccess
         }
 
 
-        [OpusDB(303, OpusAppVer.Opus51, 303, OpusBuild.v32767)]
+        [OpusDB(303, OpusAppVer.Opus51, 303, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_303()
         {
             //Endring fra 167 - For å angi respons type på mottatt hastemelding
             DM.CreateField("EdifactReceivedMessage", "ReceiptType");
         }
 
-        [OpusDB(304, OpusAppVer.Opus51, 304, OpusBuild.v32767)]
+        [OpusDB(304, OpusAppVer.Opus51, 304, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_304()
         {
             //Endring fra 169
             DM.CreateField("Journal", "FaktKvittRecallIntervall");
         }
 
-        [OpusDB(305, OpusAppVer.Opus51, 305, OpusBuild.v32767)]
+        [OpusDB(305, OpusAppVer.Opus51, 305, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_305()
         {
             //Endring fra 171
@@ -458,24 +458,24 @@ namespace OPUS.DataAccess
             DM.CreateField("SExport", "FinancialYearTo");
         }
 
-        [OpusDB(306, OpusAppVer.Opus51, 306, OpusBuild.v32767)]
+        [OpusDB(306, OpusAppVer.Opus51, 306, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_306()
         {
             //Endring fra 173
             DM.UpdateField("TimeAvtale", "SMS", FieldType.opInt);
         }
 
-        [OpusDB(307, OpusAppVer.Opus51, 307, OpusBuild.v32767)]
+        [OpusDB(307, OpusAppVer.Opus51, 307, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_307()
         {
         }
 
-        [OpusDB(308, OpusAppVer.Opus51, 308, OpusBuild.v32767)]
+        [OpusDB(308, OpusAppVer.Opus51, 308, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_308()
         {
         }
 
-        [OpusDB(310, OpusAppVer.Opus51, 310, OpusBuild.v32767)]
+        [OpusDB(310, OpusAppVer.Opus51, 310, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_310()
         {
             //Endring fra 176
@@ -485,26 +485,26 @@ namespace OPUS.DataAccess
             DM.CreateField("Account", "AccountType");
         }
 
-        [OpusDB(311, OpusAppVer.Opus51, 311, OpusBuild.v32767)]
+        [OpusDB(311, OpusAppVer.Opus51, 311, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_311()
         {
         }
 
-        [OpusDB(312, OpusAppVer.Opus51, 312, OpusBuild.v32767)]
+        [OpusDB(312, OpusAppVer.Opus51, 312, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_312()
         {
             //Endring fra 180
             DM.CreateField("TSoknad", "SkjemaType");
         }
 
-        [OpusDB(313, OpusAppVer.Opus51, 313, OpusBuild.v32767)]
+        [OpusDB(313, OpusAppVer.Opus51, 313, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_313()
         {
             //Endring fra 182
             DM.CreateField("TSoknad", "YSkadeVedleggMerknader");
         }
 
-        [OpusDB(314, OpusAppVer.Opus51, 314, OpusBuild.v32767)]
+        [OpusDB(314, OpusAppVer.Opus51, 314, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_314()
         {
             //Endring fra 184
@@ -514,7 +514,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(315, OpusAppVer.Opus51, 315, OpusBuild.v32767)]
+        [OpusDB(315, OpusAppVer.Opus51, 315, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_315()
         {
             //Endring fra 186
@@ -522,7 +522,7 @@ namespace OPUS.DataAccess
             DM.CreateField("TSoknad", "PasSamtykkeVedtakSendes");
         }
 
-        [OpusDB(316, OpusAppVer.Opus51, 316, OpusBuild.v32767)]
+        [OpusDB(316, OpusAppVer.Opus51, 316, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_316()
         {
             //Endring fra 188
@@ -530,30 +530,30 @@ namespace OPUS.DataAccess
             DM.CreateField("lnkKlinikPasient", "UGrp3");
         }
 
-        [OpusDB(317, OpusAppVer.Opus51, 317, OpusBuild.v32767)]
+        [OpusDB(317, OpusAppVer.Opus51, 317, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_317()
         {
             //Endring fra 190
             DM.CreateField("Announcement", "SearchCriteria3");
         }
 
-        [OpusDB(319, OpusAppVer.Opus51, 319, OpusBuild.v32767)]
+        [OpusDB(319, OpusAppVer.Opus51, 319, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_319()
         {
             DM.RunConvert("Convert5000");
         }
-        [OpusDB(320, OpusAppVer.Opus51, 320, OpusBuild.v32767)]
+        [OpusDB(320, OpusAppVer.Opus51, 320, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_320()
         {
             DM.CreateField("Worker", "PrescriptionDKID");
         }
-        [OpusDB(321, OpusAppVer.Opus51, 321, OpusBuild.v32767)]
+        [OpusDB(321, OpusAppVer.Opus51, 321, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_321()
         {
             DM.CreateField("Pasient", "EANLocationId");
         }
 
-        [OpusDB(322, OpusAppVer.Opus51, 322, OpusBuild.v32767)]
+        [OpusDB(322, OpusAppVer.Opus51, 322, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_322()
         {
             // Reapplies the stored definition of EcoExport_ID from the schema model instead of
@@ -565,7 +565,7 @@ namespace OPUS.DataAccess
         /// The version jumps from 322 to 700; numbering does not need to be contiguous, but a new
         /// step must use a number above the current highest.
         /// </summary>
-        [OpusDB(700, OpusAppVer.Opus51, 700, OpusBuild.v32767)]
+        [OpusDB(700, OpusAppVer.Opus51, 700, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_700()
         {
             // Postal codes are held as up to five characters of varchar text, so leading zeros are
@@ -576,7 +576,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Unlike its neighbours, this step is tagged with the Opus60 application version.
         /// </summary>
-        [OpusDB(701, OpusAppVer.Opus60, 701, OpusBuild.v32767)]
+        [OpusDB(701, OpusAppVer.Opus60, 701, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_701()
         {
             //Endring for å støtte prisliste og tannflate
@@ -590,7 +590,7 @@ namespace OPUS.DataAccess
             MSSQLDM.CreateField("Journal", "PriceCode");
         }
 
-        [OpusDB(702, OpusAppVer.Opus51, 702, OpusBuild.v32767)]
+        [OpusDB(702, OpusAppVer.Opus51, 702, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_702()
         {
             // Indexes on these columns are dropped first because SQL Server will not alter the
@@ -627,7 +627,7 @@ namespace OPUS.DataAccess
         }
         #endregion
 
-        [OpusDB(703, OpusAppVer.Opus51, 703, OpusBuild.v32767)]
+        [OpusDB(703, OpusAppVer.Opus51, 703, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_703()
         {
             // The column comes before its index because the index needs the column to exist.

@@ -112,7 +112,6 @@ namespace OPUS.DataAccess
 
             // Steps run in SortedList key order, which is FullDBVer. This is numeric order, not
             // the order the methods appear in the file.
-            SortedList methodList = GetMethods();
             // Zero means no DBGenerate row exists yet. The app version is read from the database
             // and a row is inserted first, so each later UpdateDBGenerate call has a row to write
             // to.
@@ -140,24 +139,10 @@ namespace OPUS.DataAccess
                 }
             }
 
-            foreach (MethodInfo metodInfo in methodList.GetValueList())
+            foreach (MethodInfo metodInfo in GetPendingSteps(trackInfo))
             {
                 opusDBAttribute = (OpusDBAttribute)Attribute.GetCustomAttribute(metodInfo, typeof(OpusDBAttribute));
-                if (ObjDataDBVersion.AppVer >= (short)opusDBAttribute.AppVer)
                 {
-                    // short.MaxValue, so "DBVer > dbvTmp" can never be true for an untracked app
-                    // version.
-                    short dbvTmp = 32767;
-                    if (trackInfo.ContainsKey((short)opusDBAttribute.AppVer))
-                    {
-                        dbvTmp = trackInfo[(short)opusDBAttribute.AppVer];
-                    }
-                    // A step runs if its full version is newer than the database, or its version
-                    // is newer than the one tracked for its app version. It must also share at
-                    // least one bit with the current build. For example, a Norway-only step is
-                    // skipped on a Sweden build, while OpusBuild.All matches any build that has a
-                    // set bit.
-                    if ((opusDBAttribute.FullDBVer > ObjDataDBVersion.DBVer  || (opusDBAttribute.DBVer > dbvTmp)) && (opusDBAttribute.OpusBuild & ObjDataDBVersion.CurrentBuild) > 0)
                         {
                         try
                         {
@@ -265,6 +250,38 @@ namespace OPUS.DataAccess
         }
 
         /// <summary>
+        /// Whether Update runs the step for the database of ObjDataDBVersion. Steps of an app
+        /// version above the target's are never run. A step runs if its full version is newer
+        /// than the database, or its version is newer than the one tracked for its app version
+        /// (an untracked app version counts as 32767, so only the full version decides). It must
+        /// also share at least one bit with the current build: a Norway-only step is skipped on a
+        /// Sweden build.
+        /// </summary>
+        internal bool IsPending(OpusDBAttribute opusDBAttribute, Dictionary<short, short> trackInfo)
+        {
+            if (ObjDataDBVersion.AppVer < (short)opusDBAttribute.AppVer)
+                return false;
+            short dbvTmp = 32767;
+            if (trackInfo.ContainsKey((short)opusDBAttribute.AppVer))
+            {
+                dbvTmp = trackInfo[(short)opusDBAttribute.AppVer];
+            }
+            return (opusDBAttribute.FullDBVer > ObjDataDBVersion.DBVer || (opusDBAttribute.DBVer > dbvTmp)) && (opusDBAttribute.OpusBuild & ObjDataDBVersion.CurrentBuild) > 0;
+        }
+
+        /// <summary>
+        /// The steps Update runs for the database of ObjDataDBVersion, in the order it runs them.
+        /// </summary>
+        internal List<MethodInfo> GetPendingSteps(Dictionary<short, short> trackInfo)
+        {
+            List<MethodInfo> steps = new List<MethodInfo>();
+            foreach (MethodInfo mi in GetMethods().GetValueList())
+                if (IsPending((OpusDBAttribute)Attribute.GetCustomAttribute(mi, typeof(OpusDBAttribute)), trackInfo))
+                    steps.Add(mi);
+            return steps;
+        }
+
+        /// <summary>
         /// Collects public methods carrying exactly OpusDBAttribute; subclasses of the attribute
         /// are not matched. Two steps with the same FullDBVer make SortedList.Add throw
         /// ArgumentException, so FullDBVer must be unique.
@@ -306,7 +323,7 @@ namespace OPUS.DataAccess
 
         #region OpusDBUpdate
 
-        [OpusDB(1090, OpusAppVer.Opus60, 1090, OpusBuild.All, "Converting databasetables")]
+        [OpusDB(1090, OpusAppVer.Opus60, 1090, OPUS.Main.OpusBuild.General, "Converting databasetables")]
         public void Update1090()
         {
             // Databases with StartDBVer above 600999 are refused. The UpdateCanceled subtype makes
@@ -446,7 +463,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertPatient");
         }
 
-        [OpusDB(1100, OpusAppVer.Opus60, 1100, OpusBuild.All)]
+        [OpusDB(1100, OpusAppVer.Opus60, 1100, OPUS.Main.OpusBuild.General)]
         public void Update1100()
         {
             // Returns before touching BookingObject or the booking procedures whenever the column
@@ -651,20 +668,20 @@ namespace OPUS.DataAccess
             DM.CreateTable("lnkMaterialTreatmentCode");
         }
 
-        [OpusDB(1130, OpusAppVer.Opus60, 1130, OpusBuild.All)]
+        [OpusDB(1130, OpusAppVer.Opus60, 1130, OPUS.Main.OpusBuild.General)]
         public void Update1130()
         {
             DM.CreateTable("NumberHolder");
         }
 
-        [OpusDB(1131, OpusAppVer.Opus60, 1131, OpusBuild.All)]
+        [OpusDB(1131, OpusAppVer.Opus60, 1131, OPUS.Main.OpusBuild.General)]
         public void Update1131()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 173, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 174, true);
         }
 
-        [OpusDB(1132, OpusAppVer.Opus60, 1132, OpusBuild.All)]
+        [OpusDB(1132, OpusAppVer.Opus60, 1132, OPUS.Main.OpusBuild.General)]
         public void Update1132()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 78, true);
@@ -676,7 +693,7 @@ namespace OPUS.DataAccess
             DM.CreateCheckConstraint("EmployeeActor", "CHK_EmployeeActor_EmployeeNo");
         }
 
-        [OpusDB(1134, OpusAppVer.Opus60, 1134, OpusBuild.All)]
+        [OpusDB(1134, OpusAppVer.Opus60, 1134, OPUS.Main.OpusBuild.General)]
         public void Update1134()
         {
             DM.CreateIndex("WorkPeriod", "IX_WorkPeriod_Employee_ID");
@@ -688,7 +705,7 @@ namespace OPUS.DataAccess
             DM.CreateIndex("Period", "IX_TablePeriod_Employee_ID");                        
         }
 
-        [OpusDB(1135, OpusAppVer.Opus60, 1135, OpusBuild.All)]
+        [OpusDB(1135, OpusAppVer.Opus60, 1135, OPUS.Main.OpusBuild.General)]
         public void Update1135()
         {
             // The fields must exist before the convert, which fills them.

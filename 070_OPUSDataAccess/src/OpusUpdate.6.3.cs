@@ -4,8 +4,6 @@ using System.Linq;
 using System.Text;
 using OPUS.General;
 using OPUS.Main;
-using OPUS.Setting;
-using OPUS.Supply;
 using OPUS.DataAccess.Properties;
 namespace OPUS.DataAccess
 {
@@ -15,7 +13,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// InsuranceKindTypeCode2 corresponds to 495 regarding BusinessEntity UseSocialIndividualNumber
         /// </summary>
-        [OpusDB((short)1471, OpusAppVer.Opus60, (short)1471, OpusBuild.opus32)]
+        [OpusDB((short)1471, OpusAppVer.Opus60, (short)1471, OPUS.Main.OpusBuild.General)]
         public void Update1471()
         {
             // The social insurance update runs only when the database started at a version above
@@ -30,7 +28,7 @@ namespace OPUS.DataAccess
 
         #region Update1472
 
-        [OpusDB((short)1472, OpusAppVer.Opus60, (short)1472, OpusBuild.all)]
+        [OpusDB((short)1472, OpusAppVer.Opus60, (short)1472, OPUS.Main.OpusBuild.General)]
         public void Update1472()
         {
             this.DM.CreateSP("SelectNewCustomerNo");
@@ -39,7 +37,7 @@ namespace OPUS.DataAccess
 
         #region Update1473
 
-        [OpusDB((short)1473, OpusAppVer.Opus60, (short)1473, OpusBuild.all)]
+        [OpusDB((short)1473, OpusAppVer.Opus60, (short)1473, OPUS.Main.OpusBuild.General)]
         public void Update1473()
         {
             this.DM.CreateSP("CreateNewPriceList");
@@ -51,7 +49,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// InsuranceKindTypeCode2 corresponds to 495 regarding BusinessEntity UseSocialIndividualNumber
         /// </summary>
-        [OpusDB((short)1474, OpusAppVer.Opus60, (short)1474, OpusBuild.opus4)]
+        [OpusDB((short)1474, OpusAppVer.Opus60, (short)1474, OPUS.Main.OpusBuild.General)]
         public void Update1474()
         {
             // The social insurance update runs only when the database started at a version above
@@ -66,7 +64,7 @@ namespace OPUS.DataAccess
 
         #region Update1476
 
-        [OpusDB((short)1476, OpusAppVer.Opus60, (short)1476, OpusBuild.all)]
+        [OpusDB((short)1476, OpusAppVer.Opus60, (short)1476, OPUS.Main.OpusBuild.General)]
         public void Update1476()
         {
         }
@@ -75,7 +73,7 @@ namespace OPUS.DataAccess
         #region Update1477
 
 
-        [OpusDB((short)1477, OpusAppVer.Opus60, (short)1477, OpusBuild.all)]
+        [OpusDB((short)1477, OpusAppVer.Opus60, (short)1477, OPUS.Main.OpusBuild.General)]
         public void Update1477()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.PermissionEntity.ToString()], 102, true);
@@ -84,7 +82,7 @@ namespace OPUS.DataAccess
 
         #region Update1478
 
-        [OpusDB((short)1478, OpusAppVer.Opus60, (short)1478, OpusBuild.all)]
+        [OpusDB((short)1478, OpusAppVer.Opus60, (short)1478, OPUS.Main.OpusBuild.General)]
         public void Update1478()
         {
         }
@@ -92,7 +90,7 @@ namespace OPUS.DataAccess
 
         #region Update1479
 
-        [OpusDB((short)1479, OpusAppVer.Opus60, (short)1479, OpusBuild.opus2)]
+        [OpusDB((short)1479, OpusAppVer.Opus60, (short)1479, OPUS.Main.OpusBuild.General)]
         public void Update1479()
         {
             DM.CreateSP("UpdateEmployeeInt");
@@ -102,7 +100,7 @@ namespace OPUS.DataAccess
 
         #region Update1480
 
-        [OpusDB((short)1480, OpusAppVer.Opus60, (short)1480, OpusBuild.opus8)]
+        [OpusDB((short)1480, OpusAppVer.Opus60, (short)1480, OPUS.Main.OpusBuild.General)]
         public void Update1480()
         {
             string sqlStatement = "";
@@ -116,7 +114,7 @@ namespace OPUS.DataAccess
 
         #region Update1482
 
-        [OpusDB((short)1482, OpusAppVer.Opus60, (short)1482, OpusBuild.all)]
+        [OpusDB((short)1482, OpusAppVer.Opus60, (short)1482, OPUS.Main.OpusBuild.General)]
         public void Update1482()
         {
         }
@@ -124,7 +122,7 @@ namespace OPUS.DataAccess
 
         #region Update1483
 
-        [OpusDB((short)1483, OpusAppVer.Opus60, (short)1483, OpusBuild.all)]
+        [OpusDB((short)1483, OpusAppVer.Opus60, (short)1483, OPUS.Main.OpusBuild.General)]
         public void Update1483()
         {
             DM.CreateSP("DeleteRecordTextView");
@@ -133,7 +131,7 @@ namespace OPUS.DataAccess
 
         #region Update1484
 
-        [OpusDB((short)1484, OpusAppVer.Opus60, (short)1484, OpusBuild.all)]
+        [OpusDB((short)1484, OpusAppVer.Opus60, (short)1484, OPUS.Main.OpusBuild.General)]
         public void Update1484()
         {
             this.MSSQLDM.ExecuteSQL("UPDATE InsuranceRatesNo SET Rate = 350 WHERE (PriceList_GUID = 'feead99c-76c3-4005-9cf1-9a22996406f3') AND (Insurance_GUID = 'db074d9a-0fc2-44a2-abdb-ff935f9d1ac8') ");
@@ -143,7 +141,7 @@ namespace OPUS.DataAccess
 
         #region Update1485
 
-        [OpusDB((short)1485, OpusAppVer.Opus60, (short)1485, OpusBuild.all)]
+        [OpusDB((short)1485, OpusAppVer.Opus60, (short)1485, OPUS.Main.OpusBuild.General)]
         public void Update1485()
         {
             DM.CreateSP("SelectEmptyResource");
@@ -151,7 +149,7 @@ namespace OPUS.DataAccess
         #endregion
         #region Update1486
 
-        [OpusDB((short)1486, OpusAppVer.Opus60, (short)1486, OpusBuild.all)]
+        [OpusDB((short)1486, OpusAppVer.Opus60, (short)1486, OPUS.Main.OpusBuild.General)]
         public void Update1486()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CustomerActor", "ExternalXRayID"))
@@ -169,7 +167,7 @@ namespace OPUS.DataAccess
 
         #region Update1487
 
-        [OpusDB((short)1487, OpusAppVer.Opus60, (short)1487, OpusBuild.all)]
+        [OpusDB((short)1487, OpusAppVer.Opus60, (short)1487, OPUS.Main.OpusBuild.General)]
         public void Update1487()
         {
             int recordAffected = 0;
@@ -180,7 +178,7 @@ namespace OPUS.DataAccess
 
         #region Update1488
 
-        [OpusDB((short)1488, OpusAppVer.Opus60, (short)1488, OpusBuild.all)]
+        [OpusDB((short)1488, OpusAppVer.Opus60, (short)1488, OPUS.Main.OpusBuild.General)]
         public void Update1488()
         {
             int recordAffected = 0;
@@ -225,7 +223,7 @@ namespace OPUS.DataAccess
 
         #region Update1489
 
-        [OpusDB((short)1489, OpusAppVer.Opus60, (short)1489, OpusBuild.all)]
+        [OpusDB((short)1489, OpusAppVer.Opus60, (short)1489, OPUS.Main.OpusBuild.General)]
         public void Update1489()
         {
             if (!DM.ObjectExist(ObjectType.Table, "Audit", "Audit"))
@@ -242,7 +240,7 @@ namespace OPUS.DataAccess
 
         #region Update1490
 
-        [OpusDB((short)1490, OpusAppVer.Opus60, (short)1490, OpusBuild.all)]
+        [OpusDB((short)1490, OpusAppVer.Opus60, (short)1490, OPUS.Main.OpusBuild.General)]
         public void Update1490()
         {
             DM.CreateSP("SelectGhostBookingByID");
@@ -251,7 +249,7 @@ namespace OPUS.DataAccess
 
         #region Update1491
 
-        [OpusDB((short)1491, OpusAppVer.Opus60, (short)1491, OpusBuild.all)]
+        [OpusDB((short)1491, OpusAppVer.Opus60, (short)1491, OPUS.Main.OpusBuild.General)]
         public void Update1491()
         {
             DM.UpdateField("TKassen", "PasDiagnose", FieldType.opVarchar, 255, true);
@@ -260,7 +258,7 @@ namespace OPUS.DataAccess
 
         #region Update1492
 
-        [OpusDB((short)1492, OpusAppVer.Opus60, (short)1492, OpusBuild.all)]
+        [OpusDB((short)1492, OpusAppVer.Opus60, (short)1492, OPUS.Main.OpusBuild.General)]
         public void Update1492()
         {
             if (!DM.ObjectExist(ObjectType.Table, "PayTerminalPhysical", "PayTerminalPhysical"))
@@ -298,7 +296,7 @@ namespace OPUS.DataAccess
 
         #region Update1493
 
-        [OpusDB((short)1493, OpusAppVer.Opus60, (short)1493, OpusBuild.opus8)]
+        [OpusDB((short)1493, OpusAppVer.Opus60, (short)1493, OPUS.Main.OpusBuild.General)]
         public void Update1493()
         {
             DM.UpdateField("SeDentalCareContract", "DentalCareContractID", FieldType.opVarchar, 50, true);
@@ -307,7 +305,7 @@ namespace OPUS.DataAccess
 
         #region Update1494
 
-        [OpusDB((short)1494, OpusAppVer.Opus60, (short)1494, OpusBuild.opus4)]
+        [OpusDB((short)1494, OpusAppVer.Opus60, (short)1494, OPUS.Main.OpusBuild.General)]
         public void Update1494()
         {
             string sqlStatement = "";
@@ -320,7 +318,7 @@ namespace OPUS.DataAccess
 
         #region Update1495
 
-        [OpusDB((short)1495, OpusAppVer.Opus60, (short)1495, OpusBuild.all)]
+        [OpusDB((short)1495, OpusAppVer.Opus60, (short)1495, OPUS.Main.OpusBuild.General)]
         public void Update1495()
         {
             // Do not remove this dummy but deactive
@@ -329,7 +327,7 @@ namespace OPUS.DataAccess
 
         #region Update1496
 
-        [OpusDB((short)1496, OpusAppVer.Opus62, (short)1496, OpusBuild.opus8)]
+        [OpusDB((short)1496, OpusAppVer.Opus62, (short)1496, OPUS.Main.OpusBuild.General)]
         public void Update1496()
         {
             //Claim Message
@@ -358,7 +356,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Update1497
-        [OpusDB((short)1497, OpusAppVer.Opus62, (short)1497, OpusBuild.opus8)]
+        [OpusDB((short)1497, OpusAppVer.Opus62, (short)1497, OPUS.Main.OpusBuild.General)]
         public void Update1497()
         {
             // New proc names 26.3.2008
@@ -385,7 +383,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// NewChildsToEmployee
         /// </summary>
-        [OpusDB((short)1498, OpusAppVer.Opus62, (short)1498, OpusBuild.all)]
+        [OpusDB((short)1498, OpusAppVer.Opus62, (short)1498, OPUS.Main.OpusBuild.General)]
         public void Update1498()
         {
             DM.CreateField("AnnouncementSetting", "NewChildsToEmployee_ID");
@@ -403,7 +401,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Addresstype expand, Get rid of postalcode funktionality
         /// </summary>
-        [OpusDB((short)1499, OpusAppVer.Opus62, (short)1499, OpusBuild.all)]
+        [OpusDB((short)1499, OpusAppVer.Opus62, (short)1499, OPUS.Main.OpusBuild.General)]
         public void Update1499()
         {
             // Addresstype expand, Get rid of postalcode funktionality
@@ -426,7 +424,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Phone type removed - all Phone type as own field
         /// </summary>
-        [OpusDB((short)1500, OpusAppVer.Opus62, (short)1500, OpusBuild.all)]
+        [OpusDB((short)1500, OpusAppVer.Opus62, (short)1500, OPUS.Main.OpusBuild.General)]
         public void Update1500()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MainActor", "Home"))
@@ -558,7 +556,7 @@ namespace OPUS.DataAccess
 
         #region Update1501
 
-        [OpusDB((short)1501, OpusAppVer.Opus60, (short)1501, OpusBuild.all)]
+        [OpusDB((short)1501, OpusAppVer.Opus60, (short)1501, OPUS.Main.OpusBuild.General)]
         public void Update1501()
         {
             DM.CreateSP("SelectHealthFullByPatientID");
@@ -567,7 +565,7 @@ namespace OPUS.DataAccess
 
         #region Update1502
 
-        [OpusDB((short)1502, OpusAppVer.Opus62, (short)1502, OpusBuild.opus8)]
+        [OpusDB((short)1502, OpusAppVer.Opus62, (short)1502, OPUS.Main.OpusBuild.General)]
         public void Update1502()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "PaymentResponseMessage_ID"))
@@ -591,7 +589,7 @@ namespace OPUS.DataAccess
 
         #region Update1503
 
-        [OpusDB((short)1503, OpusAppVer.Opus60, (short)1503, OpusBuild.all)]
+        [OpusDB((short)1503, OpusAppVer.Opus60, (short)1503, OPUS.Main.OpusBuild.General)]
         public void Update1503()
         {       
             this.MSSQLDM.ExecuteSQL("UPDATE TreatmentList SET ListName = 'FELLES' WHERE ListName = 'LISTAN'");
@@ -602,7 +600,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// UseOnlyActivePayTerminals
         /// </summary>
-        [OpusDB((short)1504, OpusAppVer.Opus62, (short)1504, OpusBuild.all)]
+        [OpusDB((short)1504, OpusAppVer.Opus62, (short)1504, OPUS.Main.OpusBuild.General)]
         public void Update1504()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.Setting.ToString()], 214, true);
@@ -611,7 +609,7 @@ namespace OPUS.DataAccess
 
         #region Update1505
 
-        [OpusDB((short)1505, OpusAppVer.Opus62, (short)1505, OpusBuild.all)]
+        [OpusDB((short)1505, OpusAppVer.Opus62, (short)1505, OPUS.Main.OpusBuild.General)]
         public void Update1505()
         {       
             if (!DM.ObjectExist(ObjectType.Column, "BookingObject", "DeliveryMessageType"))
@@ -625,7 +623,7 @@ namespace OPUS.DataAccess
 
         #region Update1506
 
-        [OpusDB((short)1506, OpusAppVer.Opus62, (short)1506, OpusBuild.all)]
+        [OpusDB((short)1506, OpusAppVer.Opus62, (short)1506, OPUS.Main.OpusBuild.General)]
         public void Update1506()
         {
             if (!DM.ObjectExist(ObjectType.Column, "lnkBookingNotification", "CallingCardError"))
@@ -655,7 +653,7 @@ namespace OPUS.DataAccess
 
         #region Update1507
 
-        [OpusDB((short)1507, OpusAppVer.Opus62, (short)1507, OpusBuild.all)]
+        [OpusDB((short)1507, OpusAppVer.Opus62, (short)1507, OPUS.Main.OpusBuild.General)]
         public void Update1507()
         {
             // AutoSyncTime
@@ -673,7 +671,7 @@ namespace OPUS.DataAccess
 
         #region Update1508
 
-        [OpusDB((short)1508, OpusAppVer.Opus62, (short)1508, OpusBuild.all)]
+        [OpusDB((short)1508, OpusAppVer.Opus62, (short)1508, OPUS.Main.OpusBuild.General)]
         public void Update1508()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EmailSetting", "SenderEmail"))
@@ -705,7 +703,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// ReplaceApprovedPatient
         /// </summary>
-        [OpusDB((short)1509, OpusAppVer.Opus62, (short)1509, OpusBuild.all)]
+        [OpusDB((short)1509, OpusAppVer.Opus62, (short)1509, OPUS.Main.OpusBuild.General)]
         public void Update1509()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.Setting.ToString()], 217, true);
@@ -714,7 +712,7 @@ namespace OPUS.DataAccess
         #endregion
         #region Update1510
 
-        [OpusDB((short)1510, OpusAppVer.Opus62, (short)1510, OpusBuild.all)]
+        [OpusDB((short)1510, OpusAppVer.Opus62, (short)1510, OPUS.Main.OpusBuild.General)]
         public void Update1510()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.PermissionEntity.ToString()], 103, true);
@@ -723,7 +721,7 @@ namespace OPUS.DataAccess
 
         #region Update1511
 
-        [OpusDB((short)1511, OpusAppVer.Opus62, (short)1511, OpusBuild.all)]
+        [OpusDB((short)1511, OpusAppVer.Opus62, (short)1511, OPUS.Main.OpusBuild.General)]
         public void Update1511()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.PermissionEntity.ToString()], 104, true);
@@ -732,7 +730,7 @@ namespace OPUS.DataAccess
 
         #region Update1512
 
-        [OpusDB((short)1512, OpusAppVer.Opus62, (short)1512, OpusBuild.all)]
+        [OpusDB((short)1512, OpusAppVer.Opus62, (short)1512, OPUS.Main.OpusBuild.General)]
         public void Update1512()
         {
             DM.CreateSP("SelectRecordTextTables");
@@ -741,7 +739,7 @@ namespace OPUS.DataAccess
 
         #region Update1513
 
-        [OpusDB((short)1513, OpusAppVer.Opus62, (short)1513, OpusBuild.all)]
+        [OpusDB((short)1513, OpusAppVer.Opus62, (short)1513, OPUS.Main.OpusBuild.General)]
         public void Update1513()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CostEstimate", "ATB"))
@@ -753,7 +751,7 @@ namespace OPUS.DataAccess
 
         #region Update1514
 
-        [OpusDB((short)1514, OpusAppVer.Opus62, (short)1514, OpusBuild.all)]
+        [OpusDB((short)1514, OpusAppVer.Opus62, (short)1514, OPUS.Main.OpusBuild.General)]
         public void Update1514()
         {
             this.MSSQLDM.ExecuteSQL("UPDATE [dbo].[Ini] SET Audit = '1'");
@@ -762,7 +760,7 @@ namespace OPUS.DataAccess
 
         #region Update1515
 
-        [OpusDB((short)1515, OpusAppVer.Opus62, (short)1515, OpusBuild.all)]
+        [OpusDB((short)1515, OpusAppVer.Opus62, (short)1515, OPUS.Main.OpusBuild.General)]
         public void Update1515()
         {
             DM.DeleteForeignKey("TreatmentCode", "FK_TreatmentCode_ItemCode_ID");
@@ -776,7 +774,7 @@ namespace OPUS.DataAccess
 
         #region Update1516
 
-        [OpusDB((short)1516, OpusAppVer.Opus60, (short)1516, OpusBuild.all)]
+        [OpusDB((short)1516, OpusAppVer.Opus60, (short)1516, OPUS.Main.OpusBuild.General)]
         public void Update1516()
         {
         }
@@ -784,7 +782,7 @@ namespace OPUS.DataAccess
         #endregion
         #region Update1517
 
-        [OpusDB((short)1517, OpusAppVer.Opus62, (short)1517, OpusBuild.all)]
+        [OpusDB((short)1517, OpusAppVer.Opus62, (short)1517, OPUS.Main.OpusBuild.General)]
         public void Update1517()
         {
             LoginInfo loginInfo = new LoginInfo();
@@ -802,7 +800,7 @@ namespace OPUS.DataAccess
 
         #region Update1518
 
-        [OpusDB((short)1518, OpusAppVer.Opus62, (short)1518, OpusBuild.all)]
+        [OpusDB((short)1518, OpusAppVer.Opus62, (short)1518, OPUS.Main.OpusBuild.General)]
         public void Update1518()
         {               
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.ItemCodeGroup.ToString()], 15, true);
@@ -816,7 +814,7 @@ namespace OPUS.DataAccess
 
         #region Update1519
 
-        [OpusDB((short)1519, OpusAppVer.Opus62, (short)1519, OpusBuild.all)]
+        [OpusDB((short)1519, OpusAppVer.Opus62, (short)1519, OPUS.Main.OpusBuild.General)]
         public void Update1519()
         {
             if (DM.ObjectExist(ObjectType.Column, "BookingObject", "DeliveryMessageType"))
@@ -829,7 +827,7 @@ namespace OPUS.DataAccess
 
         #region Update1520
 
-        [OpusDB((short)1520, OpusAppVer.Opus62, (short)1520, OpusBuild.all)]
+        [OpusDB((short)1520, OpusAppVer.Opus62, (short)1520, OPUS.Main.OpusBuild.General)]
         public void Update1520()
         {
             // Reserved
@@ -838,7 +836,7 @@ namespace OPUS.DataAccess
 
         #region Update1521
 
-        [OpusDB((short)1521, OpusAppVer.Opus62, (short)1521, OpusBuild.all)]
+        [OpusDB((short)1521, OpusAppVer.Opus62, (short)1521, OPUS.Main.OpusBuild.General)]
         public void Update1521()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables[Entity.PermissionEntity.ToString()], (int)Entity.DiagnosisDentist, true);
@@ -868,7 +866,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Time reservation
         /// </summary>
-        [OpusDB((short)1522, OpusAppVer.Opus62, (short)1522, OpusBuild.all)]
+        [OpusDB((short)1522, OpusAppVer.Opus62, (short)1522, OPUS.Main.OpusBuild.General)]
         public void Update1522()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Planner", "StartTime"))
@@ -889,7 +887,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Update1523
-        [OpusDB((short)1523, OpusAppVer.Opus62, (short)1523, OpusBuild.all)]
+        [OpusDB((short)1523, OpusAppVer.Opus62, (short)1523, OPUS.Main.OpusBuild.General)]
         public void Update1523()
         {
             DM.CreateView(TempTableType.RecordTextView.ToString());
@@ -899,7 +897,7 @@ namespace OPUS.DataAccess
 
         #region Update1524
 
-        [OpusDB((short)1524, OpusAppVer.Opus62, (short)1524, OpusBuild.all)]
+        [OpusDB((short)1524, OpusAppVer.Opus62, (short)1524, OPUS.Main.OpusBuild.General)]
         public void Update1524()
         {
         }

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
 
         #region Updates
 
-        [OpusDB(1562, OpusAppVer.Opus62, 1562, OpusBuild.Release)]
+        [OpusDB(1562, OpusAppVer.Opus62, 1562, OPUS.Main.OpusBuild.General)]
         public void Update1562()
         {
             // Settings 237 to 257 are registered one id at a time before GetRegSettingGroup is
@@ -38,7 +38,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("GetRegSettingGroup");
         }
 
-        [OpusDB(1563, OpusAppVer.Opus62, 1563, OpusBuild.Release)]
+        [OpusDB(1563, OpusAppVer.Opus62, 1563, OPUS.Main.OpusBuild.General)]
         public void Update1563()
         {
 
@@ -55,7 +55,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("GetBusinessWithEcoSettings");
         }
 
-        [OpusDB(1565, OpusAppVer.Opus62, 1565, OpusBuild.Release)]
+        [OpusDB(1565, OpusAppVer.Opus62, 1565, OPUS.Main.OpusBuild.General)]
         public void Update1565()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 109, true);
@@ -74,13 +74,13 @@ namespace OPUS.DataAccess
             DM.UpdateField("Saldo", "AnsvarID", FieldType.opBigInt);
         }
 
-        [OpusDB(1568, OpusAppVer.Opus62, 1568, OpusBuild.Release)]
+        [OpusDB(1568, OpusAppVer.Opus62, 1568, OPUS.Main.OpusBuild.General)]
         public void Update1568()
         {
             DM.CreateSP("CreateNewPriceList");
         }
 
-        [OpusDB(1569, OpusAppVer.Opus62, 1569, OpusBuild.Release)]
+        [OpusDB(1569, OpusAppVer.Opus62, 1569, OPUS.Main.OpusBuild.General)]
         public void Update1569()
         {
             if (!DM.ObjectExist(ObjectType.Table, "INI", "INI"))
@@ -139,7 +139,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1572, OpusAppVer.Opus62, 1572, OpusBuild.Release)]
+        [OpusDB(1572, OpusAppVer.Opus62, 1572, OPUS.Main.OpusBuild.General)]
         public void Update1572()
         {
             if (!DM.ObjectExist(ObjectType.Column, "MaterialItem", "Amount"))
@@ -148,32 +148,32 @@ namespace OPUS.DataAccess
                 DM.CreateField("MaterialItem", "Measurement");
         }
 
-        [OpusDB(1573, OpusAppVer.Opus62, 1573, OpusBuild.Release)]
+        [OpusDB(1573, OpusAppVer.Opus62, 1573, OPUS.Main.OpusBuild.General)]
         public void Update1573()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CashBalance", "Comment"))
                 DM.CreateField("CashBalance", "Comment");
         }
 
-        [OpusDB(1574, OpusAppVer.Opus62, 1574, OpusBuild.RnD)]
+        [OpusDB(1574, OpusAppVer.Opus62, 1574, OPUS.Main.OpusBuild.General)]
         public void Update1574()
         {
             if (!DM.ObjectExist(ObjectType.Table, "NoNAV0807", "NoNAV0807"))
                 DM.CreateTable("NoNAV0807");
         }
 
-        [OpusDB(1576, OpusAppVer.Opus62, 1576, OpusBuild.Release)]
+        [OpusDB(1576, OpusAppVer.Opus62, 1576, OPUS.Main.OpusBuild.General)]
         public void Update1576()
         {
             DM.CreateSP("SelectCustomer");
         }
 
-        [OpusDB(1577, OpusAppVer.Opus62, 1577, OpusBuild.Release)]
+        [OpusDB(1577, OpusAppVer.Opus62, 1577, OPUS.Main.OpusBuild.General)]
         public void Update1577()
         {
         }
 
-        [OpusDB(1578, OpusAppVer.Opus62, 1578, OpusBuild.Release)]
+        [OpusDB(1578, OpusAppVer.Opus62, 1578, OPUS.Main.OpusBuild.General)]
         public void Update1578()
         {
             DM.UpdateField("Treatment", "InternalCode", FieldType.opVarchar, 12);
@@ -181,7 +181,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertRecordTextView");
         }
 
-        [OpusDB(1579, OpusAppVer.Opus62, 1579, OpusBuild.Release)]
+        [OpusDB(1579, OpusAppVer.Opus62, 1579, OPUS.Main.OpusBuild.General)]
         public void Update1579()
         {
             DM.CreateSP("SelectMaterialBondingColor");
@@ -193,12 +193,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("update lnkMaterialTreatmentCode set TreatmentCode_ID = 29400 where TreatmentCode_ID = 20900");
         }
 
-        [OpusDB(1580, OpusAppVer.Opus62, 1580, OpusBuild.Release)]
+        [OpusDB(1580, OpusAppVer.Opus62, 1580, OPUS.Main.OpusBuild.General)]
         public void Update1580()
         {
         }
 
-        [OpusDB(1581, OpusAppVer.Opus62, 1581, OpusBuild.Release)]
+        [OpusDB(1581, OpusAppVer.Opus62, 1581, OPUS.Main.OpusBuild.General)]
         public void Update1581()
         {
             if (DM.ObjectExist(ObjectType.Table, "ExternalService", "ExternalService"))
@@ -214,7 +214,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1582, OpusAppVer.Opus62, 1582, OpusBuild.Release)]
+        [OpusDB(1582, OpusAppVer.Opus62, 1582, OPUS.Main.OpusBuild.General)]
         public void Update1582()
         {
             // Each column is dropped only when present, so this step can run on databases where
@@ -233,7 +233,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SaveApplication");
         }
 
-        [OpusDB(1583, OpusAppVer.Opus62, 1583, OpusBuild.Release)]
+        [OpusDB(1583, OpusAppVer.Opus62, 1583, OPUS.Main.OpusBuild.General)]
         public void Update1583()
         {
             if (DM.ObjectExist(ObjectType.Table, "RegExternalService", "RegExternalService"))
@@ -243,14 +243,14 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1584, OpusAppVer.Opus62, 1584, OpusBuild.Release)]
+        [OpusDB(1584, OpusAppVer.Opus62, 1584, OPUS.Main.OpusBuild.General)]
         public void Update1584()
         {
             if (!DM.ObjectExist(ObjectType.Table, "lnkBetalingEDI", "lnkBetalingEDI"))
                 DM.CreateTable("lnkBetalingEDI");
         }
 
-        [OpusDB(1585, OpusAppVer.Opus62, 1585, OpusBuild.Release)]
+        [OpusDB(1585, OpusAppVer.Opus62, 1585, OPUS.Main.OpusBuild.General)]
         public void Update1585()
         {
             // Active is added before the medicament insert and update procedures are recreated.
@@ -259,13 +259,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("InsertMedicament");
             DM.CreateSP("UpdateMedicament");
         }
-        [OpusDB(1586, OpusAppVer.Opus62, 1586, OpusBuild.Release)]
+        [OpusDB(1586, OpusAppVer.Opus62, 1586, OPUS.Main.OpusBuild.General)]
         public void Update1586()
         {
             DM.CreateSP("InsertRecord");
         }
 
-        [OpusDB(1587, OpusAppVer.Opus62, 1587, OpusBuild.Release)]
+        [OpusDB(1587, OpusAppVer.Opus62, 1587, OPUS.Main.OpusBuild.General)]
         public void Update1587()
         {
             //Crash in editing CustomerHistory and Announcement when adding a long address
@@ -275,7 +275,7 @@ namespace OPUS.DataAccess
             DM.UpdateField("Announcement", "Address2", FieldType.opVarchar, 50);
         }
 
-        [OpusDB(1588, OpusAppVer.Opus62, 1588, OpusBuild.Release)]
+        [OpusDB(1588, OpusAppVer.Opus62, 1588, OPUS.Main.OpusBuild.General)]
         public void Update1588()
         {
             // Where Update1583 already added TestMode, this guard makes the step do nothing.
@@ -284,19 +284,19 @@ namespace OPUS.DataAccess
                 DM.CreateField("RegExternalService", "TestMode");
         }
 
-        [OpusDB(1589, OpusAppVer.Opus70, 1589, OpusBuild.Release)]
+        [OpusDB(1589, OpusAppVer.Opus70, 1589, OPUS.Main.OpusBuild.General)]
         public void Update1589()
         {
         }
 
-        [OpusDB(1590, OpusAppVer.Opus70, 1590, OpusBuild.Release)]
+        [OpusDB(1590, OpusAppVer.Opus70, 1590, OPUS.Main.OpusBuild.General)]
         public void Update1590()
         {
             if (!DM.ObjectExist(ObjectType.Column, "TKassen", "EDIDato"))
                 DM.CreateField("TKassen", "EDIDato");
         }
 
-        [OpusDB(1591, OpusAppVer.Opus62, 1591, OpusBuild.Release)]
+        [OpusDB(1591, OpusAppVer.Opus62, 1591, OPUS.Main.OpusBuild.General)]
         public void Update1591()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Account", "Active"))
@@ -334,7 +334,7 @@ namespace OPUS.DataAccess
                 }
             }
         }
-        [OpusDB(1592, OpusAppVer.Opus62, 1592, OpusBuild.Release)]
+        [OpusDB(1592, OpusAppVer.Opus62, 1592, OPUS.Main.OpusBuild.General)]
         public void Update1592()
         {
             if (DM.ObjectExist(ObjectType.Table, "ExternalService", "ExternalService"))
@@ -345,13 +345,13 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1593, OpusAppVer.Opus62, 1593, OpusBuild.Release)]
+        [OpusDB(1593, OpusAppVer.Opus62, 1593, OPUS.Main.OpusBuild.General)]
         public void Update1593()
         {
 
         }
 
-        [OpusDB(1594, OpusAppVer.Opus62, 1594, OpusBuild.Release)]
+        [OpusDB(1594, OpusAppVer.Opus62, 1594, OPUS.Main.OpusBuild.General)]
         public void Update1594()
         {
             // Both guards are needed, because the table may be absent and the column only exists
@@ -365,7 +365,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1595, OpusAppVer.Opus62, 1595, OpusBuild.Release)]
+        [OpusDB(1595, OpusAppVer.Opus62, 1595, OPUS.Main.OpusBuild.General)]
         public void Update1595()
         {
             // The constraint is dropped only if it exists, so the ALTER does not fail on databases
@@ -378,7 +378,7 @@ namespace OPUS.DataAccess
         }
 
         
-        [OpusDB(1596, OpusAppVer.Opus62, 1596, OpusBuild.Release)]
+        [OpusDB(1596, OpusAppVer.Opus62, 1596, OPUS.Main.OpusBuild.General)]
         public void Update1596()
         {
            
@@ -393,43 +393,43 @@ namespace OPUS.DataAccess
             DM.CreateTable("lnkBetalingEDI");
         }
 
-        [OpusDB(1597, OpusAppVer.Opus62, 1597, OpusBuild.Release)]
+        [OpusDB(1597, OpusAppVer.Opus62, 1597, OPUS.Main.OpusBuild.General)]
         public void Update1597()
         {
            
         }
 
-        [OpusDB(1598, OpusAppVer.Opus62, 1598, OpusBuild.Release)]
+        [OpusDB(1598, OpusAppVer.Opus62, 1598, OPUS.Main.OpusBuild.General)]
         public void Update1598()
         {
         }
 
-        [OpusDB(1599, OpusAppVer.Opus62, 1599, OpusBuild.Release)]
+        [OpusDB(1599, OpusAppVer.Opus62, 1599, OPUS.Main.OpusBuild.General)]
         public void Update1599()
         {
         }
 
-        [OpusDB(1600, OpusAppVer.Opus62, 1600, OpusBuild.Release)]
+        [OpusDB(1600, OpusAppVer.Opus62, 1600, OPUS.Main.OpusBuild.General)]
         public void Update1600()
         {
         }
 
-        [OpusDB(1601, OpusAppVer.Opus62, 1601, OpusBuild.Release)]
+        [OpusDB(1601, OpusAppVer.Opus62, 1601, OPUS.Main.OpusBuild.General)]
         public void Update1601()
         {
         }
 
-        [OpusDB(1602, OpusAppVer.Opus62, 1602, OpusBuild.Release)]
+        [OpusDB(1602, OpusAppVer.Opus62, 1602, OPUS.Main.OpusBuild.General)]
         public void Update1602()
         {
         }
 
-        [OpusDB(1603, OpusAppVer.Opus62, 1603, OpusBuild.Release)]
+        [OpusDB(1603, OpusAppVer.Opus62, 1603, OPUS.Main.OpusBuild.General)]
         public void Update1603()
         {
         }
 
-        [OpusDB(1604, OpusAppVer.Opus62, 1604, OpusBuild.Release)]
+        [OpusDB(1604, OpusAppVer.Opus62, 1604, OPUS.Main.OpusBuild.General)]
         public void Update1604()
         {
             if(!DM.ObjectExist(ObjectType.Table, "CommunicationTemplate", "CommunicationTemplate"))
@@ -442,7 +442,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1605, OpusAppVer.Opus62, 1605, OpusBuild.Release)]
+        [OpusDB(1605, OpusAppVer.Opus62, 1605, OPUS.Main.OpusBuild.General)]
         public void Update1605()
         {
             // 8000 is the largest fixed length SQL Server allows for varbinary.
@@ -450,19 +450,19 @@ namespace OPUS.DataAccess
             DM.UpdateField("DentalRecordCommunicationItem", "CommunicationContent", FieldType.opVarbinary, 8000);
         }
 
-        [OpusDB(1606, OpusAppVer.Opus62, 1606, OpusBuild.Release)]
+        [OpusDB(1606, OpusAppVer.Opus62, 1606, OPUS.Main.OpusBuild.General)]
         public void Update1606()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 114, true);
         }
 
-        [OpusDB(1607, OpusAppVer.Opus62, 1607, OpusBuild.Release)]
+        [OpusDB(1607, OpusAppVer.Opus62, 1607, OPUS.Main.OpusBuild.General)]
         public void Update1607()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 115, true);
         }
 
-        [OpusDB(1608, OpusAppVer.Opus62, 1608, OpusBuild.Release)]
+        [OpusDB(1608, OpusAppVer.Opus62, 1608, OPUS.Main.OpusBuild.General)]
         public void Update1608()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 116, true);
@@ -475,7 +475,7 @@ namespace OPUS.DataAccess
             DM.UpdateField("TransReg", "AnsvarID", FieldType.opBigInt, true);
         }
 
-        [OpusDB(1610, OpusAppVer.Opus62, 1610, OpusBuild.Release)]
+        [OpusDB(1610, OpusAppVer.Opus62, 1610, OPUS.Main.OpusBuild.General)]
         public void Update1610()
         {
             bool IsMsl90or100 = false;
@@ -510,26 +510,26 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1611, OpusAppVer.Opus62, 1611, OpusBuild.Release)]
+        [OpusDB(1611, OpusAppVer.Opus62, 1611, OPUS.Main.OpusBuild.General)]
         public void Update1611()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 5, true);
         }
 
-        [OpusDB(1612, OpusAppVer.Opus62, 1612, OpusBuild.Release)]
+        [OpusDB(1612, OpusAppVer.Opus62, 1612, OPUS.Main.OpusBuild.General)]
         public void Update1612()
         {
             DM.CreateSP("SelectBookingModelDynamicByID");
         }
 
-        [OpusDB(1613, OpusAppVer.Opus62, 1613, OpusBuild.Release)]
+        [OpusDB(1613, OpusAppVer.Opus62, 1613, OPUS.Main.OpusBuild.General)]
         public void Update1613()
         {
             // Amount was created by Update1572. This step redefines it as varchar(5).
             DM.UpdateField("MaterialItem", "Amount", FieldType.opVarchar, 5, true);
         }
 
-        [OpusDB(1614, OpusAppVer.Opus62, 1614, OpusBuild.Release)]
+        [OpusDB(1614, OpusAppVer.Opus62, 1614, OPUS.Main.OpusBuild.General)]
         public void Update1614()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.framePDocument, true);
@@ -543,7 +543,7 @@ namespace OPUS.DataAccess
             DM.DeletePreDefValue("PermissionEntity", (int)Entity.frameAssainan);
         }
 
-        [OpusDB(1615, OpusAppVer.Opus62, 1615, OpusBuild.Release)]
+        [OpusDB(1615, OpusAppVer.Opus62, 1615, OPUS.Main.OpusBuild.General)]
         public void Update1615()
         {
             DM.UpdateField("MaterialItem", "ArticleNumber", FieldType.opVarchar, 50, true);
@@ -554,12 +554,12 @@ namespace OPUS.DataAccess
             DM.UpdateField("MaterialRegister", "ArticleName", FieldType.opVarchar, 50, true);
             DM.UpdateField("MaterialRegister", "PrintOutText", FieldType.opVarchar, 50, true);
         }
-        [OpusDB(1616, OpusAppVer.Opus62, 1616, OpusBuild.RnD)]
+        [OpusDB(1616, OpusAppVer.Opus62, 1616, OPUS.Main.OpusBuild.General)]
         public void Update1616()
         {
         }
 
-        [OpusDB(1617, OpusAppVer.Opus62, 1617, OpusBuild.Release)]
+        [OpusDB(1617, OpusAppVer.Opus62, 1617, OPUS.Main.OpusBuild.General)]
         public void Update1617()
         {
             // Priority is added before the employee resource procedures are recreated.
@@ -571,19 +571,19 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateEmployeeResource");
         }
 
-        [OpusDB(1618, OpusAppVer.Opus62, 1618, OpusBuild.Release)]
+        [OpusDB(1618, OpusAppVer.Opus62, 1618, OPUS.Main.OpusBuild.General)]
         public void Update1618()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], ((int)Entity.frameArticle), true);
         }
 
-        [OpusDB(1619, OpusAppVer.Opus62, 1619, OpusBuild.Release)]
+        [OpusDB(1619, OpusAppVer.Opus62, 1619, OPUS.Main.OpusBuild.General)]
         public void Update1619()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 258, true);
         }
 
-        [OpusDB(1620, OpusAppVer.Opus62, 1620, OpusBuild.Release)]
+        [OpusDB(1620, OpusAppVer.Opus62, 1620, OPUS.Main.OpusBuild.General)]
         public void Update1620()
         {
             if (!DM.ObjectExist(ObjectType.Column, "FileEcoExport", "OutputFile2"))
@@ -598,7 +598,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("FileEcoExport", "OutputFile6");
         }
 
-        [OpusDB(1621, OpusAppVer.Opus62, 1621, OpusBuild.Release)]
+        [OpusDB(1621, OpusAppVer.Opus62, 1621, OPUS.Main.OpusBuild.General)]
         public void Update1621()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], ((int)Entity.frameArticle), true);
@@ -608,24 +608,24 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE Permission SET Permission = (Permission + 1) WHERE  permissionentity_id = " + ((int)Entity.frameArticle).ToString() + " AND Permission NOT IN (Permission | 1) AND Permission != 0;");
         }
 
-        [OpusDB(1622, OpusAppVer.Opus62, 1622, OpusBuild.Release)]
+        [OpusDB(1622, OpusAppVer.Opus62, 1622, OPUS.Main.OpusBuild.General)]
         public void Update1622()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 259, true);
         }
 
-        [OpusDB(1623, OpusAppVer.Opus62, 1623, OpusBuild.Release)]
+        [OpusDB(1623, OpusAppVer.Opus62, 1623, OPUS.Main.OpusBuild.General)]
         public void Update1623()
         {
         }
 
-        [OpusDB(1624, OpusAppVer.Opus62, 1624, OpusBuild.Release)]
+        [OpusDB(1624, OpusAppVer.Opus62, 1624, OPUS.Main.OpusBuild.General)]
         public void Update1624()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 260, true);
         }
 
-        [OpusDB(1625, OpusAppVer.Opus62, 1625, OpusBuild.Release)]
+        [OpusDB(1625, OpusAppVer.Opus62, 1625, OPUS.Main.OpusBuild.General)]
         public void Update1625()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], ((int)Entity.frameCommunicationTemplate), true);
@@ -637,7 +637,7 @@ namespace OPUS.DataAccess
             DM.DeletePreDefValue("PermissionEntity", (int)Entity.frameFrameSetting);
         }
 
-        [OpusDB(1626, OpusAppVer.Opus62, 1626, OpusBuild.Release)]
+        [OpusDB(1626, OpusAppVer.Opus62, 1626, OPUS.Main.OpusBuild.General)]
         public void Update1626()
         {
             // Every role's permission on this entity is overwritten with 192 (bits 64 and 128),
@@ -645,12 +645,12 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(string.Format("UPDATE Permission SET Permission = 192 WHERE PermissionEntity_ID = {0}", (int)Entity.framePDocument));
         }
 
-        [OpusDB(1627, OpusAppVer.Opus62, 1627, OpusBuild.Release)]
+        [OpusDB(1627, OpusAppVer.Opus62, 1627, OPUS.Main.OpusBuild.General)]
         public void Update1627()
         {
         }
 
-        [OpusDB(1628, OpusAppVer.Opus62, 1628, OpusBuild.Release)]
+        [OpusDB(1628, OpusAppVer.Opus62, 1628, OPUS.Main.OpusBuild.General)]
         public void Update1628()
         {
             // The columns are added before the procedures below are recreated.
@@ -676,7 +676,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 262, true);
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 263, true);
         }
-        [OpusDB(1629, OpusAppVer.Opus62, 1629, OpusBuild.Release)]
+        [OpusDB(1629, OpusAppVer.Opus62, 1629, OPUS.Main.OpusBuild.General)]
         public void Update1629()
         {
             // The same three settings registered at the end of Update1628 are passed again here.
@@ -685,7 +685,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 263, true);
         }
 
-        [OpusDB(1630, OpusAppVer.Opus62, 1630, OpusBuild.Release)]
+        [OpusDB(1630, OpusAppVer.Opus62, 1630, OPUS.Main.OpusBuild.General)]
         public void Update1630()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], ((int)Entity.frameRunMain), true);
@@ -694,7 +694,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(string.Format("UPDATE Permission SET Permission = 192 WHERE PermissionEntity_ID = {0}", (int)Entity.frameRunMain));
         }
 
-        [OpusDB(1631, OpusAppVer.Opus62, 1631, OpusBuild.Release)]
+        [OpusDB(1631, OpusAppVer.Opus62, 1631, OPUS.Main.OpusBuild.General)]
         public void Update1631()
         {
             // Parent_PreblockID is added before the preblock procedures are recreated.

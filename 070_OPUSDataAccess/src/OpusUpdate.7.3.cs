@@ -10,19 +10,16 @@ namespace OPUS.DataAccess {
 	/// <summary>
 	/// Summary description for OpusUpdate.
 	/// </summary>
-	internal class OpusUpdate {
-		private IDM DM { get; set; }
-		private DBFetcher DBFetcher { get; set; }
-		private MSSQLDM MSSQLDM { get; set; }
+	internal partial class OpusUpdate {
 
-		[OpusDB(1525, OpusAppVer.Opus62, 1525, OpusBuild.OpusBuild)] 
+		[OpusDB(1525, OpusAppVer.Opus62, 1525, OPUS.Main.OpusBuild.General)] 
 		public void Update1525() {
 			if (!DM.ObjectExist(ObjectType.Column, "SeClaimMessage", "ATBAmount")) {
 				DM.CreateField("SeClaimMessage", "ATBAmount");
 			}
 		}
         
-		[OpusDB(1526, OpusAppVer.Opus62, 1526, OpusBuild.RunAllways)] 
+		[OpusDB(1526, OpusAppVer.Opus62, 1526, OPUS.Main.OpusBuild.General)] 
 		public void Update1526() {
 			if (!DM.ObjectExist(ObjectType.Column, "BookingObject", "CreatedInWorkScheduleMode")) {
 				DM.CreateField("BookingObject", "CreatedInWorkScheduleMode");
@@ -68,7 +65,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1527, OpusAppVer.Opus62, 1527, OpusBuild.OpusBuild)]
+		[OpusDB(1527, OpusAppVer.Opus62, 1527, OPUS.Main.OpusBuild.General)]
 		public void Update1527() {
 			if (!DM.ObjectExist(ObjectType.Column, "SePatientActor", "SpecialCondition")) {
 				DM.CreateField("SePatientActor", "SpecialCondition");
@@ -79,14 +76,14 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1528, OpusAppVer.Opus62, 1528, OpusBuild.RunAllways)]
+		[OpusDB(1528, OpusAppVer.Opus62, 1528, OPUS.Main.OpusBuild.General)]
 		public void Update1528() {
 			DM.CreateTable("ExternalService");
 			DM.CreateTable("RegExternalService");
 		}
 
 
-		[OpusDB(1529, OpusAppVer.Opus62, 1529, OpusBuild.PreBuild)]
+		[OpusDB(1529, OpusAppVer.Opus62, 1529, OPUS.Main.OpusBuild.General)]
 		public void Update1529() {
 			// The Supply object uses the same login and database culture as this update session.
 			// It then refreshes the social insurance data that already exists.
@@ -96,7 +93,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1531, OpusAppVer.Opus62, 1531, OpusBuild.RunAllways)]
+		[OpusDB(1531, OpusAppVer.Opus62, 1531, OPUS.Main.OpusBuild.General)]
 		public void Update1531() {
 			// Sets bit 1 of ActualNotification and marks CallingCardError 'OK' on every
 			// notification whose batch has bit 8 set in NotificationType. OR-ing keeps any other
@@ -114,31 +111,31 @@ namespace OPUS.DataAccess {
 		/// <summary>
 		/// Empty step. Its number still counts in the update sequence.
 		/// </summary>
-		[OpusDB(1532, OpusAppVer.Opus62, 1532, OpusBuild.RunAllways)]
+		[OpusDB(1532, OpusAppVer.Opus62, 1532, OPUS.Main.OpusBuild.General)]
 		public void Update1532() {
 		}
 
 
-		[OpusDB(1533, OpusAppVer.Opus62, 1533, OpusBuild.RunAllways)]
+		[OpusDB(1533, OpusAppVer.Opus62, 1533, OPUS.Main.OpusBuild.General)]
 		public void Update1533() {
 			DM.CreateIndex("CustomerActor", "IX_CustomerActor_CustomerNo");
 		}
 
 
-		[OpusDB(1534, OpusAppVer.Opus62, 1534, OpusBuild.RunAllways)]
+		[OpusDB(1534, OpusAppVer.Opus62, 1534, OPUS.Main.OpusBuild.General)]
 		public void Update1534() {
 			// Each UpdatePreDefValue call registers or refreshes one predefined row, here a
 			// Setting or a PermissionEntity entry, chosen by the enum's integer value.
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.PaymentNr, true);
 		}
         
-		[OpusDB(1535, OpusAppVer.Opus62, 1535, OpusBuild.RunAllways)]
+		[OpusDB(1535, OpusAppVer.Opus62, 1535, OPUS.Main.OpusBuild.General)]
 		public void Update1535() {
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)OPUS.Main.Entity.ClaimXMLSE, true);
 		}
 
 
-		[OpusDB(1536, OpusAppVer.Opus62, 1536, OpusBuild.RunAllways)]
+		[OpusDB(1536, OpusAppVer.Opus62, 1536, OPUS.Main.OpusBuild.General)]
 		public void Update1536() {
 			// Widens or sets BoxNo to VARCHAR(6). InsertPatient and UpdatePatient are then
 			// recreated to match the new length.
@@ -149,19 +146,19 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1537, OpusAppVer.Opus62, 1537, OpusBuild.RunAllways)]
+		[OpusDB(1537, OpusAppVer.Opus62, 1537, OPUS.Main.OpusBuild.General)]
 		public void Update1537() {
 		}
 
 
-		[OpusDB(1538, OpusAppVer.Opus62, 1538, OpusBuild.RunAllways)]
+		[OpusDB(1538, OpusAppVer.Opus62, 1538, OPUS.Main.OpusBuild.General)]
 		public void Update1538() {
 			DM.CreateView("PriceListWithPriceView");
 			DM.CreateView("ViewPrices");
 		}
 
 
-		[OpusDB(1539, OpusAppVer.Opus62, 1539, OpusBuild.RunAllways)]
+		[OpusDB(1539, OpusAppVer.Opus62, 1539, OPUS.Main.OpusBuild.General)]
 		public void Update1539() {
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.ScandiaOrganizationNumber, true);
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.ScandiaPaymentNumber, true);
@@ -181,13 +178,13 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1540, OpusAppVer.Opus62, 1540, OpusBuild.RunAllways)]
+		[OpusDB(1540, OpusAppVer.Opus62, 1540, OPUS.Main.OpusBuild.General)]
 		public void Update1540() {
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.Opus_patientsok, true);
 		}
 
 
-		[OpusDB(1541, OpusAppVer.Opus62, 1541, OpusBuild.RunAllways)]
+		[OpusDB(1541, OpusAppVer.Opus62, 1541, OPUS.Main.OpusBuild.General)]
 		public void Update1541() {
 			if (!DM.ObjectExist(ObjectType.Column, "RegExternalService", "Active")) {
 				DM.CreateField("RegExternalService", "Active");
@@ -198,7 +195,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1542, OpusAppVer.Opus62, 1542, OpusBuild.OpusBuild)]
+		[OpusDB(1542, OpusAppVer.Opus62, 1542, OPUS.Main.OpusBuild.General)]
 		public void Update1542() {
 			const string CReportURL = "http://risk.reporting.example/webservices/rgws.asmx";
 			MainFetcher sMainFetcher = new MainFetcher();
@@ -266,13 +263,13 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1543, OpusAppVer.Opus62, 1543, OpusBuild.RunAllways)]
+		[OpusDB(1543, OpusAppVer.Opus62, 1543, OPUS.Main.OpusBuild.General)]
 		public void Update1543() {
 			DM.CreateSP("SelectTodayList");
 		}
 
 
-		[OpusDB(1544, OpusAppVer.Opus62, 1544, OpusBuild.RunAllways)]
+		[OpusDB(1544, OpusAppVer.Opus62, 1544, OPUS.Main.OpusBuild.General)]
 		public void Update1544() {
 			if (!DM.ObjectExist(ObjectType.Column, "EcoExport", "IsExternal")) {
 				DM.CreateField("EcoExport", "IsExternal");
@@ -282,7 +279,7 @@ namespace OPUS.DataAccess {
 			}
 		}
 
-		[OpusDB(1545, OpusAppVer.Opus62, 1545, OpusBuild.RunAllways)]
+		[OpusDB(1545, OpusAppVer.Opus62, 1545, OPUS.Main.OpusBuild.General)]
 		public void Update1545() {
 			// Clears the 'OK' marker wherever ActualNotification is still 0. Rows that step 1531
 			// updated have bit 1 set and are never 0, so they keep their 'OK'.
@@ -293,13 +290,13 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1546, OpusAppVer.Opus62, 1546, OpusBuild.RunAllways)]
+		[OpusDB(1546, OpusAppVer.Opus62, 1546, OPUS.Main.OpusBuild.General)]
 		public void Update1546() {
 			DM.CreateSP("SelectBusinessPermissionList");
 		}
 
 
-		[OpusDB(1547, OpusAppVer.Opus62, 1547, OpusBuild.RunAllways)]
+		[OpusDB(1547, OpusAppVer.Opus62, 1547, OPUS.Main.OpusBuild.General)]
 		public void Update1547() {
 			if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "IBANNr")) {
 				DM.CreateField("BusinessActor", "IBANNr");
@@ -314,7 +311,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1548, OpusAppVer.Opus62, 1548, OpusBuild.RunAllways)]
+		[OpusDB(1548, OpusAppVer.Opus62, 1548, OPUS.Main.OpusBuild.General)]
 		public void Update1548() {
 			if (!DM.ObjectExist(ObjectType.Column, "AccountingSystem", "SieXML")) {
 				DM.CreateField("AccountingSystem", "SieXML");
@@ -322,20 +319,20 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1549, OpusAppVer.Opus62, 1549, OpusBuild.RunAllways)]
+		[OpusDB(1549, OpusAppVer.Opus62, 1549, OPUS.Main.OpusBuild.General)]
 		public void Update1549() {
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.ThursdaysCloseTime, true);
 		}
 
 
-		[OpusDB(1550, OpusAppVer.Opus62, 1550, OpusBuild.RunAllways)]
+		[OpusDB(1550, OpusAppVer.Opus62, 1550, OPUS.Main.OpusBuild.General)]
 		public void Update1550() {
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.ECGVisibilityLimit, true);
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.HPIVisibilityLimit, true);
 		}
 
 
-		[OpusDB(1552, OpusAppVer.Opus62, 1552, OpusBuild.OpusBuild)]
+		[OpusDB(1552, OpusAppVer.Opus62, 1552, OPUS.Main.OpusBuild.General)]
 		public void Update1552() {
 			const string CReportURL = "https://services.reporting.example/webservices/QuavoRoServices.asmx";
 			MainFetcher sMainFetcher = new MainFetcher();
@@ -388,7 +385,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1553, OpusAppVer.Opus62, 1553, OpusBuild.OpusBuild)]
+		[OpusDB(1553, OpusAppVer.Opus62, 1553, OPUS.Main.OpusBuild.General)]
 		public void Update1553() {
 			//Sie
 			if (!DM.ObjectExist(ObjectType.Table, "Ansvar", "Ansvar")) {
@@ -409,19 +406,19 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1554, OpusAppVer.Opus62, 1554, OpusBuild.RunAllways)]
+		[OpusDB(1554, OpusAppVer.Opus62, 1554, OPUS.Main.OpusBuild.General)]
 		public void Update1554() {
 			if (!DM.ObjectExist(ObjectType.Column, "Account", "Active")) {
 				DM.CreateField("Account", "Active");
 			}
 		}
 
-		[OpusDB(1555, OpusAppVer.Opus62, 1555, OpusBuild.RunAllways)]
+		[OpusDB(1555, OpusAppVer.Opus62, 1555, OPUS.Main.OpusBuild.General)]
 		public void Update1555() {
 		}
 
 
-		[OpusDB(1556, OpusAppVer.Opus70, 1556, OpusBuild.RunAllways)]
+		[OpusDB(1556, OpusAppVer.Opus70, 1556, OPUS.Main.OpusBuild.General)]
 		public void Update1556() {
 			if (!DM.ObjectExist(ObjectType.Table, "NoNAVResponseMessage", "NoNAVResponseMessage")) {
 				DM.CreateTable("NoNAVResponseMessage");
@@ -429,7 +426,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1557, OpusAppVer.Opus62, 1557, OpusBuild.RunAllways)]
+		[OpusDB(1557, OpusAppVer.Opus62, 1557, OPUS.Main.OpusBuild.General)]
 		public void Update1557() {
 			// Repeats the check from step 1553. Because OpusBuild and RunAllways steps differ,
 			// this makes sure the column exists on databases where that step may not have run.
@@ -439,7 +436,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1558, OpusAppVer.Opus62, 1558, OpusBuild.OpusBuild)]
+		[OpusDB(1558, OpusAppVer.Opus62, 1558, OPUS.Main.OpusBuild.General)]
 		public void Update1558() {
 			//Sie
 			if (!DM.ObjectExist(ObjectType.Table, "Ansvar", "Ansvar")) {
@@ -452,7 +449,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1559, OpusAppVer.Opus62, 1559, OpusBuild.RunAllways)]
+		[OpusDB(1559, OpusAppVer.Opus62, 1559, OPUS.Main.OpusBuild.General)]
 		public void Update1559() {
 			if (!DM.ObjectExist(ObjectType.Column, "FileEcoExport", "RequestID")) {
 				DM.CreateField("FileEcoExport", "RequestID");
@@ -463,12 +460,12 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1560, OpusAppVer.Opus62, 1560, OpusBuild.OpusBuild)]
+		[OpusDB(1560, OpusAppVer.Opus62, 1560, OPUS.Main.OpusBuild.General)]
 		public void Update1560() {
 		}
 
 
-		[OpusDB(1562, OpusAppVer.Opus62, 1562, OpusBuild.RunAllways)]
+		[OpusDB(1562, OpusAppVer.Opus62, 1562, OPUS.Main.OpusBuild.General)]
 		public void Update1562() {
 			//01 RegPhone	
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)Setting.RegPhoneClinic, true);
@@ -499,7 +496,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1563, OpusAppVer.Opus62, 1563, OpusBuild.RunAllways)]
+		[OpusDB(1563, OpusAppVer.Opus62, 1563, OPUS.Main.OpusBuild.General)]
 		public void Update1563() {
 			if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "ResponsibilityNo")) {
 				DM.CreateField("BusinessActor", "ResponsibilityNo");
@@ -513,7 +510,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1565, OpusAppVer.Opus62, 1565, OpusBuild.RunAllways)]
+		[OpusDB(1565, OpusAppVer.Opus62, 1565, OPUS.Main.OpusBuild.General)]
 		public void Update1565() {
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.SieXML, true);
 			DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.Ledger, true);
@@ -523,20 +520,20 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1566, OpusAppVer.Opus62, 1566, OpusBuild.OpusBuild)]
+		[OpusDB(1566, OpusAppVer.Opus62, 1566, OPUS.Main.OpusBuild.General)]
 		public void Update1566() {
 			DM.UpdateField("TransReg", "AnsvarID", FieldType.opBigInt);
 			DM.UpdateField("Saldo", "AnsvarID", FieldType.opBigInt);
 		}
 
 
-		[OpusDB(1568, OpusAppVer.Opus62, 1568, OpusBuild.RunAllways)]
+		[OpusDB(1568, OpusAppVer.Opus62, 1568, OPUS.Main.OpusBuild.General)]
 		public void Update1568() {
 			DM.CreateSP("CreateNewPriceList");
 		}
 
 
-		[OpusDB(1569, OpusAppVer.Opus62, 1569, OpusBuild.RunAllways)]
+		[OpusDB(1569, OpusAppVer.Opus62, 1569, OPUS.Main.OpusBuild.General)]
 		public void Update1569() {
 			if (!DM.ObjectExist(ObjectType.Table, "INI", "INI")) {
 				DM.CreateTable("INI");
@@ -551,7 +548,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1570, OpusAppVer.Opus62, 1570, OpusBuild.OpusBuild)]
+		[OpusDB(1570, OpusAppVer.Opus62, 1570, OPUS.Main.OpusBuild.General)]
 		public void Update1570() {
 			//Sie
 			if (!DM.ObjectExist(ObjectType.Column, "Ansvar", "Business_ID")) {
@@ -593,7 +590,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1572, OpusAppVer.Opus62, 1572, OpusBuild.RunAllways)]
+		[OpusDB(1572, OpusAppVer.Opus62, 1572, OPUS.Main.OpusBuild.General)]
 		public void Update1572() {
 			if (!DM.ObjectExist(ObjectType.Column, "MaterialItem", "Amount")) {
 				DM.CreateField("MaterialItem", "Amount");
@@ -604,12 +601,12 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1573, OpusAppVer.Opus62, 1573, OpusBuild.RunAllways)]
+		[OpusDB(1573, OpusAppVer.Opus62, 1573, OPUS.Main.OpusBuild.General)]
 		public void Update1573() {
 		}
 
 
-		[OpusDB(1574, OpusAppVer.Opus62, 1574, OpusBuild.PreBuild)]
+		[OpusDB(1574, OpusAppVer.Opus62, 1574, OPUS.Main.OpusBuild.General)]
 		public void Update1574() {
 			if (!DM.ObjectExist(ObjectType.Table, "NoNAV0807", "NoNAV0807")) {
 				DM.CreateTable("NoNAV0807");
@@ -617,18 +614,18 @@ namespace OPUS.DataAccess {
 		}
 		
 
-		[OpusDB(1576, OpusAppVer.Opus62, 1576, OpusBuild.RunAllways)]
+		[OpusDB(1576, OpusAppVer.Opus62, 1576, OPUS.Main.OpusBuild.General)]
 		public void Update1576() {
 			DM.CreateSP("SelectCustomer");
 		}
 
 		
-		[OpusDB(1577, OpusAppVer.Opus62, 1577, OpusBuild.RunAllways)]
+		[OpusDB(1577, OpusAppVer.Opus62, 1577, OPUS.Main.OpusBuild.General)]
 		public void Update1577() {
 		}
 
 
-		[OpusDB(1578, OpusAppVer.Opus62, 1578, OpusBuild.RunAllways)]
+		[OpusDB(1578, OpusAppVer.Opus62, 1578, OPUS.Main.OpusBuild.General)]
 		public void Update1578() {
 			// Sets InternalCode to varchar(12) before the record-text procedures are rebuilt
 			// against it.
@@ -638,7 +635,7 @@ namespace OPUS.DataAccess {
 		}
 
 
-		[OpusDB(1579, OpusAppVer.Opus62, 1579, OpusBuild.RunAllways)]
+		[OpusDB(1579, OpusAppVer.Opus62, 1579, OPUS.Main.OpusBuild.General)]
 		public void Update1579() {
 			DM.CreateSP("SelectMaterialBondingColor");
 			// The removals come before the renumbering. Old codes 20800 and 20900 are then

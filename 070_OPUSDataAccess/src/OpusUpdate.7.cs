@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
     /// and predefined-data work, and MSSQLDM runs plain SQL. Most schema steps test ObjectExist
     /// first, so an object that is already present is left alone instead of making the step fail.
     /// </summary>
-    internal class OpusUpdate
+    internal partial class OpusUpdate
     {
         private IDM DM { get; set; }
         private MSSQLDM MSSQLDM { get; set; }
@@ -322,7 +322,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE Setting SET DefaultValue = 'true' WHERE SettingID = 260");
         }
 
-        [OpusDB(1650, OpusAppVer.Opus62, 1650, OpusBuild.OpusUnion)]
+        [OpusDB(1650, OpusAppVer.Opus62, 1650, OPUS.Main.OpusBuild.General)]
         public void Update1650()
         {            //Sätter nuvarande ATBDemandAmount till 0 där det är null
             // The UPDATE runs only when the table exists, since it would otherwise fail on a
@@ -559,7 +559,7 @@ namespace OPUS.DataAccess
         {
         }
 
-        [OpusDB(1661, OpusAppVer.Opus62, 1661, OpusBuild.OpusIceland)]
+        [OpusDB(1661, OpusAppVer.Opus62, 1661, OPUS.Main.OpusBuild.Iceland)]
         public void Update1661()
         {
             // Each claim table is created only if missing, so a rerun creates just the ones still
@@ -690,7 +690,7 @@ namespace OPUS.DataAccess
                 DM.CreateTable("lnkDentalRecordFileItem");
         }
 
-        [OpusDB(1673, OpusAppVer.Opus62, 1673, OpusBuild.OpusPractice)]
+        [OpusDB(1673, OpusAppVer.Opus62, 1673, OPUS.Main.OpusBuild.General)]
         public void Update1673()
         {
         }

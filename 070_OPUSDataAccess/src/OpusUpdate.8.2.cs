@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// Changes MessageCentral.XmlMessage only when the column exists, so a schema without it is
         /// skipped.
         /// </summary>
-        [OpusDB(1965, OpusAppVer.Opus70, 1965, OpusBuild.All)]
+        [OpusDB(1965, OpusAppVer.Opus70, 1965, OPUS.Main.OpusBuild.General)]
         public void Update1965()
         {
             if(this.DM.ObjectExist(ObjectType.Column,"MessageCentral","XmlMessage"))

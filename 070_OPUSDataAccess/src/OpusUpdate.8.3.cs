@@ -6,19 +6,12 @@ using System.Windows.Forms;
 
 using OPUS.BusinessLogic;
 using OPUS.Main;
-using OPUS.PreDef;
-using OPUS.Employee;
-using OPUS.Account;
-using OPUS.Assets;
-using OPUS.Support;
-using OPUS.Curation;
-using OPUS.Email;
 
 namespace OPUS.DataAccess {
   /// <summary>
   /// En Library/Komponent som gjør operasjoner (oppretter, endre o.l.) på applikasjon sin struktur.
   /// </summary>
-  internal class OpusUpdate {
+  internal partial class OpusUpdate {
 
     #region Eigenskaper
 
@@ -26,12 +19,10 @@ namespace OPUS.DataAccess {
     /// Schema operations used by the steps: existence checks and creating or changing fields,
     /// tables, indexes, keys and procedures.
     /// </summary>
-    private IDM DM{ get; set; }
 
     /// <summary>
     /// Used for raw SQL statements and for the login information handed to other components.
     /// </summary>
-    private MSSQLDM MSSQLDM { get; set; }
 
     #endregion
 
@@ -428,7 +419,7 @@ namespace OPUS.DataAccess {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_QueryConcerningFinancials, true);
     }
 
-    [OpusDB((short)1609, OpusAppVer.Opus62, (short)1609, OpusBuild.Global)]
+    [OpusDB((short)1609, OpusAppVer.Opus62, (short)1609, OPUS.Main.OpusBuild.General)]
     public void Update1609()
     {
       // The trailing true is passed through to UpdateField, as it is in steps 1613 and 1615.
@@ -510,7 +501,7 @@ namespace OPUS.DataAccess {
       DM.UpdateField("MaterialRegister", "PrintOutText", FieldType.opVarchar, 50, true);
     }
 
-    [OpusDB((short)1616, OpusAppVer.Opus62, (short)1616, OpusBuild.Standard)]
+    [OpusDB((short)1616, OpusAppVer.Opus62, (short)1616, OPUS.Main.OpusBuild.General)]
     public void Update1616()
     {
       DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.ep_AdvFinInvoice, true);

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
         /// Writes permission rows 151 and 11, then moves stored permission value 271 to 32 for
         /// entity 11.
         /// </summary>
-        [OpusDB(1966, OpusAppVer.Opus70, 1966, OpusBuild.All)]
+        [OpusDB(1966, OpusAppVer.Opus70, 1966, OPUS.Main.OpusBuild.General)]
         public void Update1966()
         {
             this.DM.UpdatePreDefValue(this.DM.DB.PreDefinedDataTables["PermissionEntity"], 151, true);

@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdatering av BuildScriptTempalte.cs
         /// </summary>
-        [OpusDB(1637, OpusAppVer.Opus62, 1637, OpusBuild.All)]
+        [OpusDB(1637, OpusAppVer.Opus62, 1637, OPUS.Main.OpusBuild.General)]
         public void Update1637()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.CustomerEdit, true);
@@ -28,7 +28,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdatering av BuildScriptTempalte.cs
         /// </summary>
-        [OpusDB(1638, OpusAppVer.Opus62, 1638, OpusBuild.All)]
+        [OpusDB(1638, OpusAppVer.Opus62, 1638, OPUS.Main.OpusBuild.General)]
         public void Update1638()
         {
         }
@@ -37,7 +37,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdatering av BuildScriptTempalte.cs
         /// </summary>
-        [OpusDB(1639, OpusAppVer.Opus62, 1639, OpusBuild.All)]
+        [OpusDB(1639, OpusAppVer.Opus62, 1639, OPUS.Main.OpusBuild.General)]
         public void Update1639()
         {
             #region FileEcoExport fields
@@ -86,7 +86,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdatering av BuildScriptTempalte.cs
         /// </summary>
-        [OpusDB(1640, OpusAppVer.Opus62, 1640, OpusBuild.All)]
+        [OpusDB(1640, OpusAppVer.Opus62, 1640, OPUS.Main.OpusBuild.General)]
         public void Update1640()
         {
             // The column is added before the customer and patient views and procedures are
@@ -109,7 +109,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdaterer Abonnement med info om risk
         /// </summary>
-        [OpusDB(1641, OpusAppVer.Opus62, 1641, OpusBuild.All)]
+        [OpusDB(1641, OpusAppVer.Opus62, 1641, OPUS.Main.OpusBuild.General)]
         public void Update1641()
         {
             #region Nye felter
@@ -128,7 +128,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// hente ut info om utløpte Helsepersonell/brukere
         /// </summary>
-        [OpusDB(1642, OpusAppVer.Opus62, 1642, OpusBuild.All)]
+        [OpusDB(1642, OpusAppVer.Opus62, 1642, OPUS.Main.OpusBuild.General)]
         public void Update1642()
         {
 
@@ -171,7 +171,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdatering av BuildScriptTempalte.cs
         /// </summary>
-        [OpusDB(1643, OpusAppVer.Opus62, 1643, OpusBuild.All)]
+        [OpusDB(1643, OpusAppVer.Opus62, 1643, OPUS.Main.OpusBuild.General)]
         public void Update1643()
         {
             // This writes the predefined row for this setting. It is not limited to databases
@@ -182,7 +182,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdaterer Abonnement med info om risk
         /// </summary>
-        [OpusDB(1644, OpusAppVer.Opus62, 1644, OpusBuild.All)]
+        [OpusDB(1644, OpusAppVer.Opus62, 1644, OPUS.Main.OpusBuild.General)]
         public void Update1644()
         {
             // This repeats the column check from Update1641, so it does nothing where that step
@@ -196,7 +196,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Sletter forældet BookingObject- og Preblock felt
         /// </summary>
-        [OpusDB(1645, OpusAppVer.Opus62, 1645, OpusBuild.All)]
+        [OpusDB(1645, OpusAppVer.Opus62, 1645, OPUS.Main.OpusBuild.General)]
         public void Update1645()
         {
             #region Andre oppdaterte
@@ -229,7 +229,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Nye felter for kostnadssted og valgfritt ansattnummer
         /// </summary>
-        [OpusDB(1646, OpusAppVer.Opus62, 1646, OpusBuild.All)]
+        [OpusDB(1646, OpusAppVer.Opus62, 1646, OPUS.Main.OpusBuild.General)]
         public void Update1646()
         {
             #region Felter
@@ -263,7 +263,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Sette typen til datobasert på Use_SMS
         /// </summary>
-        [OpusDB(1647, OpusAppVer.Opus62, 1647, OpusBuild.All)]
+        [OpusDB(1647, OpusAppVer.Opus62, 1647, OPUS.Main.OpusBuild.General)]
         public void Update1647()
         {
             // This changes the type of every setting in group 5000 in a single statement.
@@ -273,7 +273,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdatering av BuildScriptTempaletet
         /// </summary>
-        [OpusDB(1648, OpusAppVer.Opus62, 1648, OpusBuild.All)]
+        [OpusDB(1648, OpusAppVer.Opus62, 1648, OPUS.Main.OpusBuild.General)]
         public void Update1648()
         {
         }
@@ -281,7 +281,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Aktiverer å laste føde- og patient nummer for kontaktperson
         /// </summary>
-        [OpusDB(1649, OpusAppVer.Opus62, 1649, OpusBuild.All)]
+        [OpusDB(1649, OpusAppVer.Opus62, 1649, OPUS.Main.OpusBuild.General)]
         public void Update1649()
         {
             // Only the default value changes here. Settings already stored for a user or clinic
@@ -292,7 +292,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Fjerner NULL-verdier i ATBDemandAmount
         /// </summary>
-        [OpusDB(1650, OpusAppVer.Opus62, 1650, OpusBuild.x86)]
+        [OpusDB(1650, OpusAppVer.Opus62, 1650, OPUS.Main.OpusBuild.General)]
         public void Update1650()
         {
             // The table may be missing in some databases, so the update runs only when it exists.
@@ -307,7 +307,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Leveringsstatus for SMS
         /// </summary>
-        [OpusDB(1651, OpusAppVer.Opus62, 1651, OpusBuild.All)]
+        [OpusDB(1651, OpusAppVer.Opus62, 1651, OPUS.Main.OpusBuild.General)]
         public void Update1651()
         {
             #region Nye felter
@@ -321,7 +321,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Aktiverer DentalCareDocument
         /// </summary>
-        [OpusDB(1652, OpusAppVer.Opus60, 1652, OpusBuild.All)]
+        [OpusDB(1652, OpusAppVer.Opus60, 1652, OPUS.Main.OpusBuild.General)]
         public void Update1652()
         {
             // This affects only the row with TreatmentCodeID 32100.
@@ -331,7 +331,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Fikse sql 2005/2008. Tillater ikke varbinary(max) med default verdi.
         /// </summary>
-        [OpusDB(1653, OpusAppVer.Opus62, 1653, OpusBuild.All)]
+        [OpusDB(1653, OpusAppVer.Opus62, 1653, OPUS.Main.OpusBuild.General)]
         public void Update1653()
         {
             Boolean isSQLServer2K8 = false;
@@ -371,7 +371,7 @@ namespace OPUS.DataAccess
             }
         }
 
-        [OpusDB(1654, OpusAppVer.Opus60, 1654, OpusBuild.All)]
+        [OpusDB(1654, OpusAppVer.Opus60, 1654, OPUS.Main.OpusBuild.General)]
         public void Update1654()
         {
         }
@@ -379,7 +379,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// St_PeriodontalDeepestPocketByPatientID
         /// </summary>
-        [OpusDB(1655, OpusAppVer.Opus62, 1655, OpusBuild.All)]
+        [OpusDB(1655, OpusAppVer.Opus62, 1655, OPUS.Main.OpusBuild.General)]
         public void Update1655()
         {
             DM.CreateSP("SelectPeriodontalDeepestPocketByPatientID");
@@ -389,7 +389,7 @@ namespace OPUS.DataAccess
         /// Sikre at ALLE feltene i Journal i restorert rad er riktig
         /// Se EUS VISP 16613
         /// </summary>
-        [OpusDB(1656, OpusAppVer.Opus62, 1656, OpusBuild.All)]
+        [OpusDB(1656, OpusAppVer.Opus62, 1656, OPUS.Main.OpusBuild.General)]
         public void Update1656()
         {
             #region BehDato
@@ -536,7 +536,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Nytt felt ClinicID i FileEcoExport
         /// </summary>
-        [OpusDB(1657, OpusAppVer.Opus62, 1657, OpusBuild.All)]
+        [OpusDB(1657, OpusAppVer.Opus62, 1657, OPUS.Main.OpusBuild.General)]
         public void Update1657()
         {
             if (!DM.ObjectExist(ObjectType.Column, "FileEcoExport", "ClinicID"))
@@ -549,7 +549,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// OE: Endre standard verdien til 2. Underliggende timer.
         /// </summary>
-        [OpusDB(1658, OpusAppVer.Opus62, 1658, OpusBuild.All)]
+        [OpusDB(1658, OpusAppVer.Opus62, 1658, OPUS.Main.OpusBuild.General)]
         public void Update1658()
         {
             // This writes the predefined default for UnderlyingHours from the predefined table.
@@ -559,7 +559,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ny sp for timeliste.
         /// </summary>
-        [OpusDB(1659, OpusAppVer.Opus62, 1659, OpusBuild.All)]
+        [OpusDB(1659, OpusAppVer.Opus62, 1659, OPUS.Main.OpusBuild.General)]
         public void Update1659()
         {
             // This rebuilds SelectWorkDayList, which Update1645 also built.
@@ -570,7 +570,7 @@ namespace OPUS.DataAccess
         /// NoNAVResponseMessage ny tabell for å lagre informasjon
         /// om respons på avregninger ift Nav database.
         /// </summary>
-        [OpusDB(1660, OpusAppVer.Opus62, 1660, OpusBuild.All)]
+        [OpusDB(1660, OpusAppVer.Opus62, 1660, OPUS.Main.OpusBuild.General)]
         public void Update1660()
         {
             if (!DM.ObjectExist(ObjectType.Table, "NoNAVResponseMessage", "NoNAVResponseMessage"))
@@ -608,7 +608,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// IS claim, ny type innsendulng og nye tabeller for å holde orden på eventuelle endringer
         /// </summary>
-        [OpusDB(1661, OpusAppVer.Opus62, 1661, OpusBuild.x64)]
+        [OpusDB(1661, OpusAppVer.Opus62, 1661, OPUS.Main.OpusBuild.General)]
         public void Update1661()
         {
             // Each table is created only if it is missing, so the step can run more than once.
@@ -628,13 +628,13 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1662, OpusAppVer.Opus62, 1662, OpusBuild.All)]
+        [OpusDB(1662, OpusAppVer.Opus62, 1662, OPUS.Main.OpusBuild.General)]
         public void Update1662()
         {
         }
 
         //EUS: 26494
-        [OpusDB(1663, OpusAppVer.Opus62, 1663, OpusBuild.All)]
+        [OpusDB(1663, OpusAppVer.Opus62, 1663, OPUS.Main.OpusBuild.General)]
         public void Update1663()
         {
         }
@@ -643,7 +643,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Legger til 2 nye settings
         /// </summary>
-        [OpusDB(1664, OpusAppVer.Opus62, 1664, OpusBuild.All)]
+        [OpusDB(1664, OpusAppVer.Opus62, 1664, OPUS.Main.OpusBuild.General)]
         public void Update1664()
         {
             // These settings are given by number rather than by SettingName.
@@ -654,7 +654,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Fikse Opptatt-tid
         /// </summary>
-        [OpusDB(1665, OpusAppVer.Opus62, 1665, OpusBuild.All)]
+        [OpusDB(1665, OpusAppVer.Opus62, 1665, OPUS.Main.OpusBuild.General)]
         public void Update1665()
         {
             // BookingCode > 20 and < 33 covers codes 21 to 32 inclusive. The same range is
@@ -669,7 +669,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Øker InternalCode feltets lengde i Journal med 10 siffer da noen kan være over 5 siffer.
         /// </summary>
-        [OpusDB(1666, OpusAppVer.Opus62, 1666, OpusBuild.All)]
+        [OpusDB(1666, OpusAppVer.Opus62, 1666, OPUS.Main.OpusBuild.General)]
         public void Update1666()
         {
             // This widens Journal.InternalCode to varchar(10).
@@ -679,7 +679,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdaterer beskrivelsen av Systemadministrator-gruppen
         /// </summary>
-        [OpusDB(1667, OpusAppVer.Opus62, 1667, OpusBuild.All)]
+        [OpusDB(1667, OpusAppVer.Opus62, 1667, OPUS.Main.OpusBuild.General)]
         public void Update1667()
         {
             StringBuilder sb = new StringBuilder();
@@ -699,7 +699,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Nye felter i CustomerHistory.
         /// </summary>
-        [OpusDB(1668, OpusAppVer.Opus62, 1668, OpusBuild.All)]
+        [OpusDB(1668, OpusAppVer.Opus62, 1668, OPUS.Main.OpusBuild.General)]
         public void Update1668()
         {
             #region Nye felter
@@ -751,7 +751,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdaterer UpdatePatientNo
         /// </summary>
-        [OpusDB(1669, OpusAppVer.Opus62, 1669, OpusBuild.All)]
+        [OpusDB(1669, OpusAppVer.Opus62, 1669, OPUS.Main.OpusBuild.General)]
         public void Update1669()
         {
             // This rebuilds the same procedure again, one build after Update1668.
@@ -761,7 +761,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Legge til Behandlingsprinsipp + Sykdomslistepunkt til Norsk pasient
         /// </summary>
-        [OpusDB(1670, OpusAppVer.Opus62, 1670, OpusBuild.All)]
+        [OpusDB(1670, OpusAppVer.Opus62, 1670, OPUS.Main.OpusBuild.General)]
         public void Update1670()
         {
             // Both columns are added only when missing, so the step can be rerun.
@@ -778,7 +778,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Rettigheter for estimat
         /// </summary>
-        [OpusDB(1671, OpusAppVer.Opus62, 1671, OpusBuild.All)]
+        [OpusDB(1671, OpusAppVer.Opus62, 1671, OPUS.Main.OpusBuild.General)]
         public void Update1671()
         {
             // The entity group is written before the entities that belong to it.
@@ -793,7 +793,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ny struktur, nye tabeller og endringer.
         /// </summary>
-        [OpusDB(1672, OpusAppVer.Opus70, 1672, OpusBuild.All)]
+        [OpusDB(1672, OpusAppVer.Opus70, 1672, OPUS.Main.OpusBuild.General)]
         public void Update1672()
         {
             // The conversion runs first, before FileItem and lnkDentalRecordFileItem are created.
@@ -818,7 +818,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdatering av PermissionEntity - > Comment
         /// </summary>
-        [OpusDB(1673, OpusAppVer.Opus62, 1673, OpusBuild.DIGITALTP)]
+        [OpusDB(1673, OpusAppVer.Opus62, 1673, OPUS.Main.OpusBuild.General)]
         public void Update1673()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.TimeBookComment, true);
@@ -828,7 +828,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// UpdateForMedsokning til builds.
         /// </summary>
-        [OpusDB(1674, OpusAppVer.Opus70, 1674, OpusBuild.All)]
+        [OpusDB(1674, OpusAppVer.Opus70, 1674, OPUS.Main.OpusBuild.General)]
         public void Update1674()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"], 108, true);
@@ -838,7 +838,7 @@ namespace OPUS.DataAccess
 
         #region Opus Dental V6.x
 
-        [OpusDB(1675, OpusAppVer.Opus62, 1675, OpusBuild.All)]
+        [OpusDB(1675, OpusAppVer.Opus62, 1675, OPUS.Main.OpusBuild.General)]
         public void Update1675()
         {
         }
@@ -847,7 +847,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Ny index
         /// </summary>
-        [OpusDB(1676, OpusAppVer.Opus62, 1676, OpusBuild.All)]
+        [OpusDB(1676, OpusAppVer.Opus62, 1676, OPUS.Main.OpusBuild.General)]
         public void Update1676()
         {
             // This index is created without an existence check, unlike the index in Update1686.
@@ -857,7 +857,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Inkluderer Fellesverktøy i uttrekket.
         /// </summary>
-        [OpusDB(1677, OpusAppVer.Opus70, 1677, OpusBuild.All)]
+        [OpusDB(1677, OpusAppVer.Opus70, 1677, OPUS.Main.OpusBuild.General)]
         public void Update1677()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCodeGroup"], 16, true);
@@ -868,7 +868,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Nye innstillinger for e-Faktura og SMS Bli Min Pasient
         /// </summary>
-        [OpusDB(1678, OpusAppVer.Opus62, 1678, OpusBuild.All)]
+        [OpusDB(1678, OpusAppVer.Opus62, 1678, OPUS.Main.OpusBuild.General)]
         public void Update1678()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)SettingName.BMP_SMS_Reminder, true);
@@ -879,7 +879,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Lagre valgt SMS-mal på booking og kunngjøring av time.
         /// </summary>
-        [OpusDB(1679, OpusAppVer.Opus62, 1679, OpusBuild.All)]
+        [OpusDB(1679, OpusAppVer.Opus62, 1679, OPUS.Main.OpusBuild.General)]
         public void Update1679()
         {
             // The column is added before the Booking view and the insert and update procedures are
@@ -894,7 +894,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBooking");
         }
 
-        [OpusDB(1680, OpusAppVer.Opus62, 1680, OpusBuild.All)]
+        [OpusDB(1680, OpusAppVer.Opus62, 1680, OPUS.Main.OpusBuild.General)]
         public void Update1680()
         {
         }
@@ -902,7 +902,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Navn på eksterne web services
         /// </summary>
-        [OpusDB(1681, OpusAppVer.Opus62, 1681, OpusBuild.All)]
+        [OpusDB(1681, OpusAppVer.Opus62, 1681, OPUS.Main.OpusBuild.General)]
         public void Update1681()
         {
             // These renames run only when the ExternalService table exists. Each one matches a
@@ -918,7 +918,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Oppdatering av avtale / reservasjon prestasjoner.
         /// </summary>
-        [OpusDB(1682, OpusAppVer.Opus62, 1682, OpusBuild.All)]
+        [OpusDB(1682, OpusAppVer.Opus62, 1682, OPUS.Main.OpusBuild.General)]
         public void Update1682()
         {
             DM.CreateSP("SelectWorkPeriodList");
@@ -928,7 +928,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Aktiverer SetClosed for virtuell lås av tann.
         /// </summary>
-        [OpusDB(1683, OpusAppVer.Opus62, 1683, OpusBuild.All)]
+        [OpusDB(1683, OpusAppVer.Opus62, 1683, OPUS.Main.OpusBuild.General)]
         public void Update1683()
         {
             // The column and the table are each created only when missing.
@@ -946,7 +946,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Låse opp Customer
         /// </summary>
-        [OpusDB(1685, OpusAppVer.Opus62, 1685, OpusBuild.All)]
+        [OpusDB(1685, OpusAppVer.Opus62, 1685, OPUS.Main.OpusBuild.General)]
         public void Update1685()
         {
             // The column is added before the view and procedures below are rebuilt.
@@ -974,7 +974,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Nytt felt TakstIDRef og indeks på JrLocked
         /// </summary>
-        [OpusDB(1686, OpusAppVer.Opus62, 1686, OpusBuild.All)]
+        [OpusDB(1686, OpusAppVer.Opus62, 1686, OPUS.Main.OpusBuild.General)]
         public void Update1686()
         {
             if (!DM.ObjectExist(ObjectType.Column, "JrLocked", "TakstIDRef"))

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
     /// Most steps check existence first, so running a step against a database that already has the
     /// object does nothing instead of failing.
     /// </summary>
-    internal class OpusUpdate
+    internal partial class OpusUpdate
     {
         /// <summary>
         /// Schema objects are created, dropped and checked through DM. Literal SQL statements go

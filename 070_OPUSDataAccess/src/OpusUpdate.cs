@@ -294,7 +294,7 @@ namespace OPUS.DataAccess
                 DM.UpdateField(tableName, columnName);
         }
 
-        [OpusDB(1090, OpusAppVer.Opus60 , 1090, OpusBuild.OpusALL, "Converting databasetables")]
+        [OpusDB(1090, OpusAppVer.Opus60 , 1090, OPUS.Main.OpusBuild.General, "Converting databasetables")]
         public void Update1090()
         {
             // Databases whose start version is above 600999 are rejected. Update records the
@@ -393,7 +393,7 @@ namespace OPUS.DataAccess
 
         }
 
-        [OpusDB(1091, OpusAppVer.Opus60, 1091, OpusBuild.OpusALL)]
+        [OpusDB(1091, OpusAppVer.Opus60, 1091, OPUS.Main.OpusBuild.General)]
         public void Update1091()
         {
             // The existence check lets this step run again on a database that already has the
@@ -407,19 +407,19 @@ namespace OPUS.DataAccess
         /// <summary>
         /// The OpusNO build flag means this runs only in builds that share that bit.
         /// </summary>
-        [OpusDB(1092, OpusAppVer.Opus60, 1092, OpusBuild.OpusNO)]
+        [OpusDB(1092, OpusAppVer.Opus60, 1092, OPUS.Main.OpusBuild.Norway)]
         public void Update1092() {
             DM.CreateSP("InsertPatientNo");
         }
         #endregion
         #region Update Health SP
-        [OpusDB(1093, OpusAppVer.Opus60, 1093, OpusBuild.OpusALL)]
+        [OpusDB(1093, OpusAppVer.Opus60, 1093, OPUS.Main.OpusBuild.General)]
         public void Update1093() {
             DM.CreateSP("SelectHealthFullByPatientID");
         }
         #endregion
         #region Clinical Views
-        [OpusDB(1094, OpusAppVer.Opus60, 1094, OpusBuild.OpusALL)]
+        [OpusDB(1094, OpusAppVer.Opus60, 1094, OPUS.Main.OpusBuild.General)]
         public void Update1094() {
             DM.CreateView("Pasient");
             DM.CreateView("Company");
@@ -427,14 +427,14 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Update 1095
-        [OpusDB(1095, OpusAppVer.Opus60, 1095, OpusBuild.OpusALL)]
+        [OpusDB(1095, OpusAppVer.Opus60, 1095, OPUS.Main.OpusBuild.General)]
         public void Update1095() {
             DM.CreateSP("UpdateNBHealth");
         }
         #endregion
 
         #region Update Business 1096
-        [OpusDB(1096, OpusAppVer.Opus60, 1096, OpusBuild.OpusALL)]
+        [OpusDB(1096, OpusAppVer.Opus60, 1096, OPUS.Main.OpusBuild.General)]
         public void Update1096() {
             DM.CreateSP("GetBusinessWithEcoSettings");
             DM.CreateSP("InsertBusiness");
@@ -443,14 +443,14 @@ namespace OPUS.DataAccess
         #endregion Update Business
 
         #region Update 1097
-        [OpusDB(1097, OpusAppVer.Opus60, 1097, OpusBuild.OpusALL)]
+        [OpusDB(1097, OpusAppVer.Opus60, 1097, OPUS.Main.OpusBuild.General)]
         public void Update1097() {
             DM.CreateSP("SelectHealthFullByPatientID");
         }
         #endregion
 
         #region Update 1098
-        [OpusDB(1098, OpusAppVer.Opus60, 1098, OpusBuild.OpusALL)]
+        [OpusDB(1098, OpusAppVer.Opus60, 1098, OPUS.Main.OpusBuild.General)]
         public void Update1098() {
             if (!DM.ObjectExist(ObjectType.PrimaryKey, "lnkUserUserGroup", "PK_lnkUserUserGroup_User_ID_UserGroup_GUID"))
                 DM.CreatePrimaryKey("lnkUserUserGroup");
@@ -458,14 +458,14 @@ namespace OPUS.DataAccess
         #endregion Update 1098
 
         #region Update 1099 InsertPatient
-        [OpusDB(1099, OpusAppVer.Opus60, 1099, OpusBuild.OpusALL)]
+        [OpusDB(1099, OpusAppVer.Opus60, 1099, OPUS.Main.OpusBuild.General)]
         public void Update1099()
         {
             DM.CreateSP("InsertPatient");
         }
         #endregion Update 1099 InsertPatient
 
-        [OpusDB(1100, OpusAppVer.Opus60, 1100, OpusBuild.OpusALL)]
+        [OpusDB(1100, OpusAppVer.Opus60, 1100, OPUS.Main.OpusBuild.General)]
         public void Update1100()
         {
             // The rest of this step runs only when the column is missing. The SPs are rebuilt
@@ -480,7 +480,7 @@ namespace OPUS.DataAccess
         }
 
         #region Update Clinical Scheme Views
-        [OpusDB(1101, OpusAppVer.Opus60, 1101, OpusBuild.OpusALL)]
+        [OpusDB(1101, OpusAppVer.Opus60, 1101, OPUS.Main.OpusBuild.General)]
         public void Update1101()
         {
             DM.CreateView("ClassicPasientCompanyView");
@@ -490,7 +490,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Update Health SP
-        [OpusDB(1102, OpusAppVer.Opus60, 1102, OpusBuild.OpusALL)]
+        [OpusDB(1102, OpusAppVer.Opus60, 1102, OPUS.Main.OpusBuild.General)]
         public void Update1102() {
             DM.CreateSP("SelectHealthFullByPatientID");
         }
@@ -500,7 +500,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Runs only in builds sharing the OpusSE bit.
         /// </summary>
-        [OpusDB(1103, OpusAppVer.Opus60, 1103, OpusBuild.OpusSE)]
+        [OpusDB(1103, OpusAppVer.Opus60, 1103, OPUS.Main.OpusBuild.Sweden)]
         public void Update1103()
         {
             DM.CreateSP("UpdatePatientSe");
@@ -511,7 +511,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Runs only in builds sharing the OpusNO bit.
         /// </summary>
-        [OpusDB(1104, OpusAppVer.Opus60, 1104, OpusBuild.OpusNO)]
+        [OpusDB(1104, OpusAppVer.Opus60, 1104, OPUS.Main.OpusBuild.Norway)]
         public void Update1104()
         {
             DM.CreateSP("UpdatePatientNo");
@@ -519,7 +519,7 @@ namespace OPUS.DataAccess
         #endregion Update SP UpdatePatientNo
 
         #region Update UpdatePatient & InsertPatient
-        [OpusDB(1105, OpusAppVer.Opus60, 1105, OpusBuild.OpusALL)]
+        [OpusDB(1105, OpusAppVer.Opus60, 1105, OPUS.Main.OpusBuild.General)]
         public void Update1105()
         {
             DM.CreateSP("UpdatePatient");
@@ -528,7 +528,7 @@ namespace OPUS.DataAccess
         #endregion Update UpdatePatient & InsertPatient
 
         #region Update SelectWorkPeriodDynamic
-        [OpusDB(1106, OpusAppVer.Opus60, 1106, OpusBuild.OpusALL)]
+        [OpusDB(1106, OpusAppVer.Opus60, 1106, OPUS.Main.OpusBuild.General)]
         public void Update1106()
         {
             DM.CreateSP("SelectWorkPeriodDynamic");
@@ -536,7 +536,7 @@ namespace OPUS.DataAccess
         #endregion Update SelectWorkPeriodDynamic
 
         #region Update Health, ChangeDataType Sign_Employee_ID
-        [OpusDB(1107, OpusAppVer.Opus60, 1107, OpusBuild.OpusALL)]
+        [OpusDB(1107, OpusAppVer.Opus60, 1107, OPUS.Main.OpusBuild.General)]
         public void Update1107()
         {
             DM.UpdateField("Health", "SignEmployee_ID", FieldType.opInt);
@@ -544,7 +544,7 @@ namespace OPUS.DataAccess
         #endregion Update Health, ChangeDataType Sign_Employee_ID
 
         #region Update InsertHealth And UpdateHealth To Opus 6.1
-        [OpusDB(1108, OpusAppVer.Opus60, 1108, OpusBuild.OpusALL)]
+        [OpusDB(1108, OpusAppVer.Opus60, 1108, OPUS.Main.OpusBuild.General)]
         public void Update1108()
         {
             DM.CreateSP("InsertHealth");
@@ -553,7 +553,7 @@ namespace OPUS.DataAccess
         #endregion Update Health / InsertHealth And UpdateHealth To Opus 6.1
 
         #region Update ClassicPasientView
-        [OpusDB(1109, OpusAppVer.Opus60, 1109, OpusBuild.OpusALL)]
+        [OpusDB(1109, OpusAppVer.Opus60, 1109, OPUS.Main.OpusBuild.General)]
         public void Update1109()
         {
             DM.CreateView("ClassicPasientView");
@@ -561,7 +561,7 @@ namespace OPUS.DataAccess
         #endregion Update ClassicPasientView
 
         #region Update User Permission
-        [OpusDB(1110, OpusAppVer.Opus60, 1110, OpusBuild.OpusALL)]
+        [OpusDB(1110, OpusAppVer.Opus60, 1110, OPUS.Main.OpusBuild.General)]
         public void Update1110()
         {
             DM.CreateSP("SelectUserPermissionList");
@@ -569,7 +569,7 @@ namespace OPUS.DataAccess
         #endregion Update User Permission
 
         #region Update InsertPeriod SP
-        [OpusDB(1111, OpusAppVer.Opus60, 1111, OpusBuild.OpusALL)]
+        [OpusDB(1111, OpusAppVer.Opus60, 1111, OPUS.Main.OpusBuild.General)]
         public void Update1111()
         {
             DM.CreateSP("InsertPeriod");
@@ -577,7 +577,7 @@ namespace OPUS.DataAccess
         #endregion Update InsertPeriod SP
 
         #region Update Employee
-        [OpusDB(1112, OpusAppVer.Opus60, 1112, OpusBuild.OpusALL)]
+        [OpusDB(1112, OpusAppVer.Opus60, 1112, OPUS.Main.OpusBuild.General)]
         public void Update1112()
         {
             DM.CreateSP("SelectEmployeeList");
@@ -587,7 +587,7 @@ namespace OPUS.DataAccess
         #endregion Update Employee
 
         #region Update Treatment
-        [OpusDB(1115, OpusAppVer.Opus60, 1115, OpusBuild.OpusALL)]
+        [OpusDB(1115, OpusAppVer.Opus60, 1115, OPUS.Main.OpusBuild.General)]
         public void Update1115()
         {
             // The existence check keeps a rerun from failing on an existing column. The view is
@@ -599,7 +599,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Update PreDefinedValue EntityPermission for FileManager
-        [OpusDB(1116, OpusAppVer.Opus60, 1116, OpusBuild.OpusALL)]
+        [OpusDB(1116, OpusAppVer.Opus60, 1116, OPUS.Main.OpusBuild.General)]
         public void Update1116()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 76, true);
@@ -607,7 +607,7 @@ namespace OPUS.DataAccess
         #endregion Update PreDefinedValue EntityPermission for FileManager
 
         #region Update Patient Control Filler
-        [OpusDB(1117, OpusAppVer.Opus60, 1117, OpusBuild.OpusALL)]
+        [OpusDB(1117, OpusAppVer.Opus60, 1117, OPUS.Main.OpusBuild.General)]
         public void Update1117()
         {
             DM.CreateSP("SelectMainDataControlFiller");
@@ -615,7 +615,7 @@ namespace OPUS.DataAccess
         #endregion Update Patient Control Filler
 
         #region Update Treatment View
-        [OpusDB(1118, OpusAppVer.Opus60, 1118, OpusBuild.OpusALL)]
+        [OpusDB(1118, OpusAppVer.Opus60, 1118, OPUS.Main.OpusBuild.General)]
         public void Update1118()
         {
             DM.CreateView("TreatmentView");
@@ -623,7 +623,7 @@ namespace OPUS.DataAccess
         #endregion Udpate Treatment View
 
         #region Add permission Book Meeting
-        [OpusDB(1119, OpusAppVer.Opus60, 1119, OpusBuild.OpusALL)]
+        [OpusDB(1119, OpusAppVer.Opus60, 1119, OPUS.Main.OpusBuild.General)]
         public void Update1119()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 77, true);
@@ -632,7 +632,7 @@ namespace OPUS.DataAccess
 
 
         #region Add Website and Email address to employee
-        [OpusDB(1120, OpusAppVer.Opus60, 1120, OpusBuild.OpusALL)]
+        [OpusDB(1120, OpusAppVer.Opus60, 1120, OPUS.Main.OpusBuild.General)]
         public void Update1120()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 171, true);
@@ -641,7 +641,7 @@ namespace OPUS.DataAccess
         #endregion Add Website and Email address to employee
 
         #region Update EmployeeSimple View with Comment
-        [OpusDB(1121, OpusAppVer.Opus60, 1121, OpusBuild.OpusALL)]
+        [OpusDB(1121, OpusAppVer.Opus60, 1121, OPUS.Main.OpusBuild.General)]
         public void Update1121()
         {
             DM.CreateView("EmployeeSimple");
@@ -650,7 +650,7 @@ namespace OPUS.DataAccess
         #endregion Update EmployeeSimple with comment
 
         #region Update Planner
-        [OpusDB(1122, OpusAppVer.Opus60, 1122, OpusBuild.OpusALL)]
+        [OpusDB(1122, OpusAppVer.Opus60, 1122, OPUS.Main.OpusBuild.General)]
         public void Update1122()
         {
             DM.CreateSP("SelectPlannerDynamic");
@@ -661,7 +661,7 @@ namespace OPUS.DataAccess
         #endregion Update Planner
 
         #region Update PreDefinedValue HealthFields
-        [OpusDB(1123, OpusAppVer.Opus60, 1123, OpusBuild.OpusALL)]
+        [OpusDB(1123, OpusAppVer.Opus60, 1123, OPUS.Main.OpusBuild.General)]
         public void Update1123()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["HealthField"], 10, true);
@@ -676,7 +676,7 @@ namespace OPUS.DataAccess
         #endregion Update PreDefinedValue HealthFields
 
         #region Update SelectTodayList
-        [OpusDB(1124, OpusAppVer.Opus60, 1124, OpusBuild.OpusALL)]
+        [OpusDB(1124, OpusAppVer.Opus60, 1124, OPUS.Main.OpusBuild.General)]
         public void Update1124()
         {
             DM.CreateSP("SelectTodayList");
@@ -684,7 +684,7 @@ namespace OPUS.DataAccess
         #endregion Update SelectTodayList
 
         #region Update SelectEmployee
-        [OpusDB(1125, OpusAppVer.Opus60, 1125, OpusBuild.OpusALL)]
+        [OpusDB(1125, OpusAppVer.Opus60, 1125, OPUS.Main.OpusBuild.General)]
         public void Update1125()
         {
             DM.CreateSP("SelectEmployeeByID");
@@ -692,7 +692,7 @@ namespace OPUS.DataAccess
         #endregion Update SelectEmployee
 
         #region Update EnterpriseActor
-        [OpusDB(1126, OpusAppVer.Opus60, 1126, OpusBuild.OpusALL)]
+        [OpusDB(1126, OpusAppVer.Opus60, 1126, OPUS.Main.OpusBuild.General)]
         public void Update1126()
         {
             DM.UpdateField("EnterpriseActor", "RegisteredOffice", FieldType.opVarchar, 50);
@@ -702,7 +702,7 @@ namespace OPUS.DataAccess
         #endregion Update EnterpriseActor
 
         #region Update SelectMainDataControlFiller, View and Add PrescriptionID
-        [OpusDB(1127, OpusAppVer.Opus60, 1127, OpusBuild.OpusALL)]
+        [OpusDB(1127, OpusAppVer.Opus60, 1127, OPUS.Main.OpusBuild.General)]
         public void Update1127()
         {
             DM.CreateSP("SelectMainDataControlFiller");
@@ -716,7 +716,7 @@ namespace OPUS.DataAccess
         #endregion Update SelectMainDataControlFiller, View and Add PrescriptionID
 
         #region Update SelectJournalDataByPatientID for Fime filter
-        [OpusDB(1128, OpusAppVer.Opus60, 1128, OpusBuild.OpusALL)]
+        [OpusDB(1128, OpusAppVer.Opus60, 1128, OPUS.Main.OpusBuild.General)]
         public void Update1128()
         {
             DM.CreateSP("SelectJournalDataByPatientID");
@@ -724,7 +724,7 @@ namespace OPUS.DataAccess
         #endregion Update SelectJournalDataByPatientID for Fime filter
 
         #region Update MaterialRegister, MaterialItem, lnkMaterialTreatmentCode
-        [OpusDB(1129, OpusAppVer.Opus60, 1129, OpusBuild.OpusALL)]
+        [OpusDB(1129, OpusAppVer.Opus60, 1129, OPUS.Main.OpusBuild.General)]
         public void Update1129()
         {
             DM.CreateTable("MaterialRegister");
@@ -734,7 +734,7 @@ namespace OPUS.DataAccess
         #endregion Update MaterialRegister, MaterialItem, lnkMaterialTreatmentCode
 
         #region update numberholder
-        [OpusDB(1130, OpusAppVer.Opus60, 1130, OpusBuild.OpusALL)]
+        [OpusDB(1130, OpusAppVer.Opus60, 1130, OPUS.Main.OpusBuild.General)]
         public void Update1130()
         {
             // Later steps, starting with 1135, add columns to this table, so this step has to sort
@@ -744,7 +744,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Update PreDefinedValue Business Web and Epost
-        [OpusDB(1131, OpusAppVer.Opus60, 1131, OpusBuild.OpusALL)]
+        [OpusDB(1131, OpusAppVer.Opus60, 1131, OPUS.Main.OpusBuild.General)]
         public void Update1131()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 173, true);
@@ -753,14 +753,14 @@ namespace OPUS.DataAccess
         #endregion Update PreDefinedValue Business Web and Epost
 
         #region Update PreDefinedValue EntityPermission for MaterialRegister
-        [OpusDB(1132, OpusAppVer.Opus60, 1132, OpusBuild.OpusALL)]
+        [OpusDB(1132, OpusAppVer.Opus60, 1132, OPUS.Main.OpusBuild.General)]
         public void Update1132()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 78, true);
         }
         #endregion Update PreDefinedValue EntityPermission for MaterialRegister
         #region Update 1133 Canstraint on EmployeeNo
-        [OpusDB(1133, OpusAppVer.Opus60, 1133, OpusBuild.OpusALL)]
+        [OpusDB(1133, OpusAppVer.Opus60, 1133, OPUS.Main.OpusBuild.General)]
         public void Update1133()
         {
             DM.CreateCheckConstraint("EmployeeActor", "CHK_EmployeeActor_EmployeeNo");
@@ -768,7 +768,7 @@ namespace OPUS.DataAccess
         #endregion Update 1133 Canstraint on EmployeeNo
 
         #region Update 1134 IndexOn Period and Workperiod
-        [OpusDB(1134, OpusAppVer.Opus60, 1134, OpusBuild.OpusALL)]
+        [OpusDB(1134, OpusAppVer.Opus60, 1134, OPUS.Main.OpusBuild.General)]
         public void Update1134()
         {
             DM.CreateIndex("WorkPeriod", "IX_WorkPeriod_Employee_ID");
@@ -782,7 +782,7 @@ namespace OPUS.DataAccess
         #endregion Update 1134 IndexOn Period and Workperiod
 
         #region Update 1135 Add PatNummerSeries To NumberHolder
-        [OpusDB(1135, OpusAppVer.Opus60, 1135, OpusBuild.OpusALL)]
+        [OpusDB(1135, OpusAppVer.Opus60, 1135, OPUS.Main.OpusBuild.General)]
         public void Update1135()
         {
             // These fields have no existence check, unlike the other steps. The convert below runs
@@ -795,7 +795,7 @@ namespace OPUS.DataAccess
         #endregion Update Add PatNummerSeries To NumberHolder
 
         #region Update 1136 CreateNewFields
-        [OpusDB(1136, OpusAppVer.Opus60, 1136, OpusBuild.OpusALL)]
+        [OpusDB(1136, OpusAppVer.Opus60, 1136, OPUS.Main.OpusBuild.General)]
         public void Update1136()
         {
             DM.CreateField("SMS", "Employee_ID");
@@ -853,7 +853,7 @@ namespace OPUS.DataAccess
         #endregion Update 1136 CreateNewFields
 
         #region Update 1137 NewProcForPatAndCust
-        [OpusDB(1137, OpusAppVer.Opus60, 1137, OpusBuild.OpusALL)]
+        [OpusDB(1137, OpusAppVer.Opus60, 1137, OPUS.Main.OpusBuild.General)]
         public void Update1137()
         {
             DM.CreateSP("InsertPatient");
@@ -863,7 +863,7 @@ namespace OPUS.DataAccess
         #endregion Update 1137 NewProcForPatAndCust
 
         #region Update 1138 SelectSMSSettings
-        [OpusDB(1138, OpusAppVer.Opus60, 1138, OpusBuild.OpusALL)]
+        [OpusDB(1138, OpusAppVer.Opus60, 1138, OPUS.Main.OpusBuild.General)]
         public void Update1138()
         {
             DM.CreateSP("SelectSMSSettingsByBusinessID");
@@ -871,7 +871,7 @@ namespace OPUS.DataAccess
         #endregion Update 1138 SelectSMSSettings
 
         #region Update PermissionEntity SMS
-        [OpusDB(1139, OpusAppVer.Opus60, 1139, OpusBuild.OpusALL)]
+        [OpusDB(1139, OpusAppVer.Opus60, 1139, OPUS.Main.OpusBuild.General)]
         public void Update1139()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 79, true);
@@ -879,7 +879,7 @@ namespace OPUS.DataAccess
         #endregion Update PermissionEntity SMS
 
         #region Add Booking category to customer and statistic
-        [OpusDB(1141, OpusAppVer.Opus60, 1141, OpusBuild.OpusALL)]
+        [OpusDB(1141, OpusAppVer.Opus60, 1141, OPUS.Main.OpusBuild.General)]
         public void Update1141()
         {
             // Each column is checked separately, so a partly applied earlier run can still finish
@@ -892,7 +892,7 @@ namespace OPUS.DataAccess
         #endregion Add Booking category to customer and statistic
 
         #region project SPs and Health table changed
-        [OpusDB(1142, OpusAppVer.Opus60, 1142, OpusBuild.OpusALL)]
+        [OpusDB(1142, OpusAppVer.Opus60, 1142, OPUS.Main.OpusBuild.General)]
         public void Update1142()
         {
             DM.CreateSP("SelectHealthFullByPatientID");
@@ -902,7 +902,7 @@ namespace OPUS.DataAccess
         #endregion project SPs
 
         #region Changes in DataTypes to make all user_ID compatible with Fx
-        [OpusDB(1143, OpusAppVer.Opus60, 1143, OpusBuild.OpusALL)]
+        [OpusDB(1143, OpusAppVer.Opus60, 1143, OPUS.Main.OpusBuild.General)]
         public void Update1143()
         {
             // Takes the target column definition from the DB model's table list rather than an
@@ -912,7 +912,7 @@ namespace OPUS.DataAccess
         #endregion Changes in DataTypes to make all user_ID compatible with Fx
 
         #region Add license to file business for widows update
-        [OpusDB(1144, OpusAppVer.Opus60, 1144, OpusBuild.OpusALL)]
+        [OpusDB(1144, OpusAppVer.Opus60, 1144, OPUS.Main.OpusBuild.General)]
         public void Update1144()
         {
 
@@ -930,7 +930,7 @@ namespace OPUS.DataAccess
         #endregion Add license to file business for widows update
 
         #region Add SP for selecting Employee that will be activted
-        [OpusDB(1145, OpusAppVer.Opus60, 1145, OpusBuild.OpusALL)]
+        [OpusDB(1145, OpusAppVer.Opus60, 1145, OPUS.Main.OpusBuild.General)]
         public void Update1145()
         {
             DM.CreateSP("SelectEmployeeToActivate");
@@ -938,7 +938,7 @@ namespace OPUS.DataAccess
         #endregion Add SP for selecting Employee that will be activted
 
         #region Add User_ID to booking history
-        [OpusDB(1146, OpusAppVer.Opus60, 1146, OpusBuild.OpusALL)]
+        [OpusDB(1146, OpusAppVer.Opus60, 1146, OPUS.Main.OpusBuild.General)]
         public void Update1146()
         {
             DM.CreateSP("SelectBookingDynamicByID");
@@ -947,7 +947,7 @@ namespace OPUS.DataAccess
         #endregion Add User_ID to booking history
 
         #region Add SP for non Opus Billing
-        [OpusDB(1147, OpusAppVer.Opus60, 1147, OpusBuild.OpusALL)]
+        [OpusDB(1147, OpusAppVer.Opus60, 1147, OPUS.Main.OpusBuild.General)]
         public void Update1147()
         {
             DM.CreateSP("UpdateNBHealth");
@@ -955,7 +955,7 @@ namespace OPUS.DataAccess
         #endregion Add SP for non Opus Billing
 
         #region Add SP for non Opus Billing
-        [OpusDB(1148, OpusAppVer.Opus60, 1148, OpusBuild.OpusALL)]
+        [OpusDB(1148, OpusAppVer.Opus60, 1148, OPUS.Main.OpusBuild.General)]
         public void Update1148()
         {
             DM.CreateSP("GetBusinessWithEcoSettings");
@@ -963,7 +963,7 @@ namespace OPUS.DataAccess
         #endregion Add SP for non Opus Billing
 
         #region Add view worker
-        [OpusDB(1149, OpusAppVer.Opus60, 1149, OpusBuild.OpusALL)]
+        [OpusDB(1149, OpusAppVer.Opus60, 1149, OPUS.Main.OpusBuild.General)]
         public void Update1149()
         {
             DM.CreateView("Worker");
@@ -972,7 +972,7 @@ namespace OPUS.DataAccess
         #endregion Add view worker
 
         #region Sp for Employee
-        [OpusDB(1150, OpusAppVer.Opus60, 1150, OpusBuild.OpusALL)]
+        [OpusDB(1150, OpusAppVer.Opus60, 1150, OPUS.Main.OpusBuild.General)]
         public void Update1150()
         {
             DM.CreateSP("SelectEmployeeByID");
@@ -983,7 +983,7 @@ namespace OPUS.DataAccess
         #endregion Sp for Employee
 
         #region Update 1151 for DBGenerate
-        [OpusDB(1151, OpusAppVer.Opus60, 1151, OpusBuild.OpusALL)]
+        [OpusDB(1151, OpusAppVer.Opus60, 1151, OPUS.Main.OpusBuild.General)]
         public void Update1151()
         {
             DM.CreateControlField("DBGenerate", "Locked");
@@ -991,7 +991,7 @@ namespace OPUS.DataAccess
         #endregion Update 1151 for DBGenerate
 
         #region Update 1152 DeleteRecordTextView
-        [OpusDB(1152, OpusAppVer.Opus60, 1152, OpusBuild.OpusALL)]
+        [OpusDB(1152, OpusAppVer.Opus60, 1152, OPUS.Main.OpusBuild.General)]
         public void Update1152()
         {
             DM.CreateSP("DeleteRecordTextView");

@@ -98,23 +98,23 @@ namespace OPUS.DataAccess
         {
         }
 
-        [OpusDB(2476, OpusAppVer.Opus71, 2476, OpusBuild.FEPublic)]
+        [OpusDB(2476, OpusAppVer.Opus71, 2476, OPUS.Main.OpusBuild.General)]
         public void Update2476()
         {
         }
 
-        [OpusDB(2477, OpusAppVer.Opus71, 2477, OpusBuild.FEPublic)]
+        [OpusDB(2477, OpusAppVer.Opus71, 2477, OPUS.Main.OpusBuild.General)]
         public void Update2477()
         {
 
         }
 
-        [OpusDB(2478, OpusAppVer.Opus71, 2478, OpusBuild.FEPublic)]
+        [OpusDB(2478, OpusAppVer.Opus71, 2478, OPUS.Main.OpusBuild.General)]
         public void Update2478()
         {
         }
 
-        [OpusDB(2479, OpusAppVer.Opus71, 2479, OpusBuild.FEPublic)]
+        [OpusDB(2479, OpusAppVer.Opus71, 2479, OPUS.Main.OpusBuild.General)]
         public void Update2479()
         {
         }
@@ -130,7 +130,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB(2483, OpusAppVer.Opus71, 2483, OpusBuild.FourComplete)]
+        [OpusDB(2483, OpusAppVer.Opus71, 2483, OPUS.Main.OpusBuild.General)]
         public void Update2483()
         {
             // For a table check, the table name is given as both arguments.
@@ -146,7 +146,7 @@ namespace OPUS.DataAccess
             supply.SpecialFunctionUpdateICD10Diagnosis();
         }
 
-        [OpusDB(2484, OpusAppVer.Opus71, 2484, OpusBuild.FourComplete)]
+        [OpusDB(2484, OpusAppVer.Opus71, 2484, OPUS.Main.OpusBuild.General)]
         public void Update2484()
         {
             if (!DM.ObjectExist(ObjectType.Table, "HealthEArchiveFi", "HealthEArchiveFi"))
@@ -202,7 +202,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE RegSetting SET SettingValue = 30 WHERE ISNUMERIC(SettingValue) = 0 AND Setting_ID = 296");
         }
 
-        [OpusDB(2487, OpusAppVer.Opus71, 2487, OpusBuild.FEPublic)]
+        [OpusDB(2487, OpusAppVer.Opus71, 2487, OPUS.Main.OpusBuild.General)]
         public void Update2487()
         {
             if (!DM.ObjectExist(ObjectType.Table, "PRIVILIXService", "LastImportedDate"))
@@ -232,13 +232,13 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL("UPDATE Treatment SET Insurance2_GUID = 'D5E57DAC-1032-4AB0-AF9F-3428DFA217DA', Insurance3_GUID = NULL WHERE TreatmentGUID = '1D81500F-4199-4ABA-924D-3C06BB209329'");
         }
 
-        [OpusDB(2490, OpusAppVer.Opus71, 2490, OpusBuild.FEPublic)]
+        [OpusDB(2490, OpusAppVer.Opus71, 2490, OPUS.Main.OpusBuild.General)]
         public void Update2490()
         {
             DM.CreateSP("InsertPatientNo");
         }
 
-        [OpusDB(2491, OpusAppVer.Opus71, 2491, OpusBuild.FEPublic)]
+        [OpusDB(2491, OpusAppVer.Opus71, 2491, OPUS.Main.OpusBuild.General)]
         public void Update2491()
         {
         }
@@ -270,7 +270,7 @@ namespace OPUS.DataAccess
         {
         }
 
-        [OpusDB(2501, OpusAppVer.Opus71, 2501, OpusBuild.FourComplete)]
+        [OpusDB(2501, OpusAppVer.Opus71, 2501, OPUS.Main.OpusBuild.General)]
         public void Update2501()
         {
             if (!DM.ObjectExist(ObjectType.Table, "JournalEArchiveFi", "TreatmentPlanStatus"))
@@ -306,14 +306,14 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], Entity.HealthAssessment.GetHashCode(), true);
         }
 
-        [OpusDB(2510, OpusAppVer.Opus71, 2510, OpusBuild.FourComplete)]
+        [OpusDB(2510, OpusAppVer.Opus71, 2510, OPUS.Main.OpusBuild.General)]
         public void Update2510()
         {
            if (!DM.ObjectExist(ObjectType.Column, "JournalEArchiveFi", "Surface"))
                DM.CreateField("JournalEArchiveFi", "Surface");
         }
 
-        [OpusDB(2511, OpusAppVer.Opus71, 2511, OpusBuild.FEPublic)]
+        [OpusDB(2511, OpusAppVer.Opus71, 2511, OPUS.Main.OpusBuild.General)]
         public void Update2511()
         {
         }
@@ -332,7 +332,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateEmployee");
         }
 
-        [OpusDB(2513, OpusAppVer.Opus71, 2513, OpusBuild.FEPublic)]
+        [OpusDB(2513, OpusAppVer.Opus71, 2513, OPUS.Main.OpusBuild.General)]
         public void Update2513()
         {
             if (!DM.ObjectExist(ObjectType.Column, "AnnouncementArea", "Description"))
@@ -361,13 +361,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB(2516, OpusAppVer.Opus71, 2516, OpusBuild.FourCommunity)]
+        [OpusDB(2516, OpusAppVer.Opus71, 2516, OPUS.Main.OpusBuild.General)]
         public void Update2516()
         {
             DM.CreateSP("Createpedstatistics");
         }
 
-        [OpusDB(2517, OpusAppVer.Opus71, 2517, OpusBuild.FEPublic)]
+        [OpusDB(2517, OpusAppVer.Opus71, 2517, OPUS.Main.OpusBuild.General)]
         public void Update2517()
         {
             StringBuilder sql = new StringBuilder();
@@ -386,7 +386,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sql.ToString());
         }
 
-        [OpusDB(2518, OpusAppVer.Opus71, 2518, OpusBuild.FEPublic)]
+        [OpusDB(2518, OpusAppVer.Opus71, 2518, OPUS.Main.OpusBuild.General)]
         public void Update2518()
         {
             // Dropping and re-adding gives the column its current definition. Any values stored in
@@ -410,7 +410,7 @@ namespace OPUS.DataAccess
             supply.SpecialFunctionUpdateZipcode();
         }
 
-        [OpusDB(2521, OpusAppVer.Opus71, 2521, OpusBuild.FEPublic)]
+        [OpusDB(2521, OpusAppVer.Opus71, 2521, OPUS.Main.OpusBuild.General)]
         public void Update2521()
         {
 
@@ -442,13 +442,13 @@ namespace OPUS.DataAccess
                 DM.CreateField("Announcement", "Guardian2LastName");
         }
 
-        [OpusDB(2524, OpusAppVer.Opus71, 2524, OpusBuild.FEPublic)]
+        [OpusDB(2524, OpusAppVer.Opus71, 2524, OPUS.Main.OpusBuild.General)]
         public void Update2524()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 403, true);
         }
 
-        [OpusDB(2525, OpusAppVer.Opus71, 2525, OpusBuild.FEPublic)]
+        [OpusDB(2525, OpusAppVer.Opus71, 2525, OPUS.Main.OpusBuild.General)]
         public void Update2525()
         {
             StringBuilder sql = new StringBuilder();
@@ -480,7 +480,7 @@ namespace OPUS.DataAccess
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], 404, true);
         }
 
-        [OpusDB(2527, OpusAppVer.Opus71, 2527, OpusBuild.FourCommunity)]
+        [OpusDB(2527, OpusAppVer.Opus71, 2527, OPUS.Main.OpusBuild.General)]
         public void Update2527()
         {
             StringBuilder sql = new StringBuilder();
@@ -496,7 +496,7 @@ namespace OPUS.DataAccess
             MSSQLDM.ExecuteSQL(sql.ToString());
         }
 
-        [OpusDB(2528, OpusAppVer.Opus71, 2528, OpusBuild.FourCommunity)]
+        [OpusDB(2528, OpusAppVer.Opus71, 2528, OPUS.Main.OpusBuild.General)]
         public void Update2528()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], 124, true);
@@ -512,7 +512,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("Announcement", "Guardian2ToRemove");
         }
 
-        [OpusDB(2530, OpusAppVer.Opus71, 2530, OpusBuild.FEPublic)]
+        [OpusDB(2530, OpusAppVer.Opus71, 2530, OPUS.Main.OpusBuild.General)]
         public void Update2530()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AutoDeleteGuardians"))
@@ -535,7 +535,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdatePatient");
         }
 
-        [OpusDB(2532, OpusAppVer.Opus71, 2532, OpusBuild.FEPublic)]
+        [OpusDB(2532, OpusAppVer.Opus71, 2532, OPUS.Main.OpusBuild.General)]
         public void Update2532()
         {
             if (!DM.ObjectExist(ObjectType.Column, "NoPatientActor", "SchoolDistrictArea"))
@@ -548,13 +548,13 @@ namespace OPUS.DataAccess
             DM.CreateSP("SelectHealthFullByID");
         }
 
-        [OpusDB(2539, OpusAppVer.Opus71, 2539, OpusBuild.FEPublic)]
+        [OpusDB(2539, OpusAppVer.Opus71, 2539, OPUS.Main.OpusBuild.General)]
         public void Update2539()
         {
             MSSQLDM.ExecuteSQL("UPDATE ExternalService SET DisplayFields = 7 WHERE ExternalServiceGUID = 'EC9B6B4F-3129-4FE6-B97F-E6D099E62356'");
         }
 
-        [OpusDB(2545, OpusAppVer.Opus71, 2545, OpusBuild.FEPublic)]
+        [OpusDB(2545, OpusAppVer.Opus71, 2545, OPUS.Main.OpusBuild.General)]
         public void Update2545()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CustomerHistory", "ImportedFromPRIVILIX"))
@@ -571,7 +571,7 @@ namespace OPUS.DataAccess
             DM.CreateView("Patient");
         }
 
-        [OpusDB(2546, OpusAppVer.Opus71, 2546, OpusBuild.FEPublic)]
+        [OpusDB(2546, OpusAppVer.Opus71, 2546, OPUS.Main.OpusBuild.General)]
         public void Update2546()
         {
             // Only rows imported from PRIVILIX that already have a SchoolDistrictArea lose their
@@ -595,7 +595,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateBookingModel");
         }
 
-        [OpusDB(2548, OpusAppVer.Opus71, 2548, OpusBuild.FEPublic)]
+        [OpusDB(2548, OpusAppVer.Opus71, 2548, OPUS.Main.OpusBuild.General)]
         public void Update2548()
         {
 
@@ -614,7 +614,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("Announcement", "ImportUser_Id");
         }
 
-        [OpusDB(2551, OpusAppVer.Opus71, 2551, OpusBuild.FEPublic)]
+        [OpusDB(2551, OpusAppVer.Opus71, 2551, OPUS.Main.OpusBuild.General)]
         public void Update2551()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "AutoResync"))
@@ -623,7 +623,7 @@ namespace OPUS.DataAccess
                 DM.CreateField("PRIVILIXService", "AutoResyncDate");
         }
 
-        [OpusDB(2552, OpusAppVer.Opus71, 2552, OpusBuild.FEPublic)]
+        [OpusDB(2552, OpusAppVer.Opus71, 2552, OPUS.Main.OpusBuild.General)]
         public void Update2552()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "ImportNewPatients"))
@@ -636,7 +636,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
         }
 
-        [OpusDB(2554, OpusAppVer.Opus71, 2554, OpusBuild.FEPublic)]
+        [OpusDB(2554, OpusAppVer.Opus71, 2554, OPUS.Main.OpusBuild.General)]
         public void Update2554()
         {
             DM.CreateSP("InsertPatientNo");
@@ -649,7 +649,7 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateGuardian");
         }
 
-        [OpusDB(2556, OpusAppVer.Opus71, 2556, OpusBuild.FEPublic)]
+        [OpusDB(2556, OpusAppVer.Opus71, 2556, OPUS.Main.OpusBuild.General)]
         public void Update2556()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PRIVILIXService", "EnableFullSync"))
@@ -678,7 +678,7 @@ namespace OPUS.DataAccess
                 DM.CreateTable("BusinessAPIPermission");
         }
 
-        [OpusDB(2563, OpusAppVer.Opus71, 2563, OpusBuild.FourCommunity)]
+        [OpusDB(2563, OpusAppVer.Opus71, 2563, OPUS.Main.OpusBuild.General)]
         public void Update2563()
         {
             // The column is added before the two procedures are recreated.

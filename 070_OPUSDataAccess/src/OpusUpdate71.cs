@@ -25,7 +25,7 @@ namespace OPUS.DataAccess
         /// region). The last argument is OpusBuild.No here; some later steps use IPlus or Munter
         /// instead.
         /// </summary>
-        [OpusDB(2256, OpusAppVer.Opus71, 2256, OpusBuild.No)]
+        [OpusDB(2256, OpusAppVer.Opus71, 2256, OPUS.Main.OpusBuild.General)]
         public void Update2256()
         {
             StringBuilder sqlQuery = new StringBuilder();
@@ -60,7 +60,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2257 -> 2258
 
 
-        [OpusDB(2257, OpusAppVer.Opus71, 2257, OpusBuild.No)]
+        [OpusDB(2257, OpusAppVer.Opus71, 2257, OPUS.Main.OpusBuild.General)]
         public void Update2257()
         {
         }
@@ -70,7 +70,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2258 -> 2259
 
 
-        [OpusDB(2258, OpusAppVer.Opus71, 2258, OpusBuild.No)]
+        [OpusDB(2258, OpusAppVer.Opus71, 2258, OPUS.Main.OpusBuild.General)]
         public void Update2258()
         {
             // The existence check makes the step harmless to run again. CreateField is reached
@@ -86,7 +86,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2259 -> 2260
 
 
-        [OpusDB(2259, OpusAppVer.Opus71, 2259, OpusBuild.No)]
+        [OpusDB(2259, OpusAppVer.Opus71, 2259, OPUS.Main.OpusBuild.General)]
         public void Update2259()
         {
             if (!DM.ObjectExist(ObjectType.Index, "Journal", "INC_IX_Journal_PID_RID_ID_Skjult_Kode_Status_InsuranceSystem_Fordeling_TVRID_7"))
@@ -100,7 +100,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2269 -> 2270
 
 
-        [OpusDB(2269, OpusAppVer.Opus71, 2269, OpusBuild.No)]
+        [OpusDB(2269, OpusAppVer.Opus71, 2269, OPUS.Main.OpusBuild.General)]
         public void Update2269()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)OPUS.Main.Entity.SocialInsuranceCoverage, true);
@@ -111,7 +111,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2270 -> 2271
 
 
-        [OpusDB(2270, OpusAppVer.Opus71, 2270, OpusBuild.No)]
+        [OpusDB(2270, OpusAppVer.Opus71, 2270, OPUS.Main.OpusBuild.General)]
         public void Update2270()
         {
             if (!DM.ObjectExist(ObjectType.Column, "DeviationProp", "PropText"))
@@ -125,7 +125,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2271 -> 2272
 
 
-        [OpusDB(2271, OpusAppVer.Opus71, 2271, OpusBuild.No)]
+        [OpusDB(2271, OpusAppVer.Opus71, 2271, OPUS.Main.OpusBuild.General)]
         public void Update2271()
         {
             // The Supply object gets the updater's LoginInfo before either special function is
@@ -141,7 +141,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2272 -> 2273
 
 
-        [OpusDB(2272, OpusAppVer.Opus71, 2272, OpusBuild.No)]
+        [OpusDB(2272, OpusAppVer.Opus71, 2272, OPUS.Main.OpusBuild.General)]
         public void Update2272()
         {
             if (!DM.ObjectExist(ObjectType.Column, "Journal", "AlternativeId"))
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2273 -> 2274
 
 
-        [OpusDB(2273, OpusAppVer.Opus71, 2273, OpusBuild.No)]
+        [OpusDB(2273, OpusAppVer.Opus71, 2273, OPUS.Main.OpusBuild.General)]
         public void Update2273()
         {
         }
@@ -165,7 +165,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2279 -> 2280
 
 
-        [OpusDB(2279, OpusAppVer.Opus71, 2279, OpusBuild.No)]
+        [OpusDB(2279, OpusAppVer.Opus71, 2279, OPUS.Main.OpusBuild.General)]
         public void Update2279()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CountyActor", "CareModel"))
@@ -184,7 +184,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2280 -> 2281
 
 
-        [OpusDB(2280, OpusAppVer.Opus71, 2280, OpusBuild.No)]
+        [OpusDB(2280, OpusAppVer.Opus71, 2280, OPUS.Main.OpusBuild.General)]
         public void Update2280()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)OPUS.Main.Setting.UseBusinessFilterEverywhere, true);
@@ -195,7 +195,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2281 -> 2282
 
 
-        [OpusDB(2281, OpusAppVer.Opus71, 2281, OpusBuild.No)]
+        [OpusDB(2281, OpusAppVer.Opus71, 2281, OPUS.Main.OpusBuild.General)]
         public void Update2281()
         {
             if (DM.ObjectExist(ObjectType.Column, "lnkKlinikPasient", "StatusFreeText"))
@@ -211,7 +211,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2282 -> 2283
 
 
-        [OpusDB(2282, OpusAppVer.Opus71, 2282, OpusBuild.No)]
+        [OpusDB(2282, OpusAppVer.Opus71, 2282, OPUS.Main.OpusBuild.General)]
         public void Update2282()
         {
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
@@ -222,7 +222,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2283 -> 2284
 
 
-        [OpusDB(2283, OpusAppVer.Opus71, 2283, OpusBuild.No)]
+        [OpusDB(2283, OpusAppVer.Opus71, 2283, OPUS.Main.OpusBuild.General)]
         public void Update2283()
         {
             // ID 74 is addressed directly here and again in step 2292, so later steps see whatever
@@ -245,7 +245,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2284 -> 2285
 
 
-        [OpusDB(2284, OpusAppVer.Opus71, 2284, OpusBuild.No)]
+        [OpusDB(2284, OpusAppVer.Opus71, 2284, OPUS.Main.OpusBuild.General)]
         public void Update2284()
         {
             if (!DM.ObjectExist(ObjectType.Column, "XRaySettings", "User_ID"))
@@ -259,7 +259,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2285 -> 2286
 
 
-        [OpusDB(2285, OpusAppVer.Opus71, 2285, OpusBuild.No)]
+        [OpusDB(2285, OpusAppVer.Opus71, 2285, OPUS.Main.OpusBuild.General)]
         public void Update2285()
         {
         }
@@ -269,7 +269,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2286 -> 2287
 
 
-        [OpusDB(2286, OpusAppVer.Opus71, 2286, OpusBuild.No)]
+        [OpusDB(2286, OpusAppVer.Opus71, 2286, OPUS.Main.OpusBuild.General)]
         public void Update2286()
         {
         }
@@ -279,7 +279,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2287 -> 2288
 
 
-        [OpusDB(2287, OpusAppVer.Opus71, 2287, OpusBuild.No)]
+        [OpusDB(2287, OpusAppVer.Opus71, 2287, OPUS.Main.OpusBuild.General)]
         public void Update2287()
         {
         }
@@ -289,7 +289,7 @@ namespace OPUS.DataAccess
 		#region DataDBVersion 2288 -> 2289
 
 
-        [OpusDB(2288, OpusAppVer.Opus71, 2288, OpusBuild.No)]
+        [OpusDB(2288, OpusAppVer.Opus71, 2288, OPUS.Main.OpusBuild.General)]
         public void Update2288()
         {
             if (!DM.ObjectExist(ObjectType.Column, "EconomySettingActor", "UseEKelaWarnings"))
@@ -308,7 +308,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2289 -> 2290
 
 
-        [OpusDB(2289, OpusAppVer.Opus71, 2289, OpusBuild.No)]
+        [OpusDB(2289, OpusAppVer.Opus71, 2289, OPUS.Main.OpusBuild.General)]
         public void Update2289()
         {
             // Only the foreign key is removed. The User_ID column added in step 2284 stays.
@@ -323,7 +323,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2290 -> 2291
 
 
-        [OpusDB(2290, OpusAppVer.Opus71, 2290, OpusBuild.No)]
+        [OpusDB(2290, OpusAppVer.Opus71, 2290, OPUS.Main.OpusBuild.General)]
         public void Update2290()
         {
         }
@@ -333,7 +333,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2291 -> 2292
 
 
-        [OpusDB(2291, OpusAppVer.Opus71, 2291, OpusBuild.No)]
+        [OpusDB(2291, OpusAppVer.Opus71, 2291, OPUS.Main.OpusBuild.General)]
         public void Update2291()
         {
             // This query runs on every build, even those where the Munter check below fails.
@@ -358,7 +358,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2292 -> 2293
 
 
-        [OpusDB(2292, OpusAppVer.Opus71, 2292, OpusBuild.No)]
+        [OpusDB(2292, OpusAppVer.Opus71, 2292, OPUS.Main.OpusBuild.General)]
         public void Update2292()
         {
             // The entity is registered before its description and sort order are changed below.
@@ -372,7 +372,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2293 -> 2294
 
 
-        [OpusDB(2293, OpusAppVer.Opus71, 2293, OpusBuild.No)]
+        [OpusDB(2293, OpusAppVer.Opus71, 2293, OPUS.Main.OpusBuild.General)]
         public void Update2293()
         {
             // The permission rows and the entity default are both set to 64, so existing users and
@@ -386,7 +386,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2294 -> 2300
 
 
-        [OpusDB(2294, OpusAppVer.Opus71, 2294, OpusBuild.No)]
+        [OpusDB(2294, OpusAppVer.Opus71, 2294, OPUS.Main.OpusBuild.General)]
         public void Update2294()
         {
         }
@@ -396,7 +396,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2300 -> 2301
 
 
-        [OpusDB(2300, OpusAppVer.Opus71, 2300, OpusBuild.No)]
+        [OpusDB(2300, OpusAppVer.Opus71, 2300, OPUS.Main.OpusBuild.General)]
         public void Update2300()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)OPUS.Main.Setting.EconomyUseExportRows, true);
@@ -407,7 +407,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2301 -> 2302
 
 
-        [OpusDB(2301, OpusAppVer.Opus71, 2301, OpusBuild.No)]
+        [OpusDB(2301, OpusAppVer.Opus71, 2301, OPUS.Main.OpusBuild.General)]
         public void Update2301()
         {
             DM.CreateFunction("GetRefDateForHonRed");
@@ -418,7 +418,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2302 -> 2303
 
 
-        [OpusDB(2302, OpusAppVer.Opus71, 2302, OpusBuild.No)]
+        [OpusDB(2302, OpusAppVer.Opus71, 2302, OPUS.Main.OpusBuild.General)]
         public void Update2302()
         {
         }
@@ -428,7 +428,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2308 -> 2309
 
 
-        [OpusDB(2308, OpusAppVer.Opus71, 2308, OpusBuild.No)]
+        [OpusDB(2308, OpusAppVer.Opus71, 2308, OPUS.Main.OpusBuild.General)]
         public void Update2308()
         {
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
@@ -439,7 +439,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2309 -> 2310
 
 
-        [OpusDB(2309, OpusAppVer.Opus71, 2309, OpusBuild.No)]
+        [OpusDB(2309, OpusAppVer.Opus71, 2309, OPUS.Main.OpusBuild.General)]
         public void Update2309()
         {
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
@@ -450,7 +450,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2310 -> 2311
 
 
-        [OpusDB(2310, OpusAppVer.Opus71, 2310, OpusBuild.No)]
+        [OpusDB(2310, OpusAppVer.Opus71, 2310, OPUS.Main.OpusBuild.General)]
         public void Update2310()
         {
             DM.CreateSP("SearchFreeWorkPeriodsBELSAVEL");
@@ -461,7 +461,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2315 -> 2316
 
 
-        [OpusDB(2315, OpusAppVer.Opus71, 2315, OpusBuild.No)]
+        [OpusDB(2315, OpusAppVer.Opus71, 2315, OPUS.Main.OpusBuild.General)]
         public void Update2315()
         {
             if (!DM.ObjectExist(ObjectType.Index, "CustomerHistory", "IX_CustomerHistory_CustomerID_PostalCode_RegDate"))
@@ -475,7 +475,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2316 -> 2317
 
 
-        [OpusDB(2316, OpusAppVer.Opus71, 2316, OpusBuild.No)]
+        [OpusDB(2316, OpusAppVer.Opus71, 2316, OPUS.Main.OpusBuild.General)]
         public void Update2316()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CostEstimate", "TotalVAT"))
@@ -489,7 +489,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2317 -> 2318
 
 
-        [OpusDB(2317, OpusAppVer.Opus71, 2317, OpusBuild.No)]
+        [OpusDB(2317, OpusAppVer.Opus71, 2317, OPUS.Main.OpusBuild.General)]
         public void Update2317()
         {
             // The index created in step 2315 is dropped here and replaced by the one below, whose
@@ -517,7 +517,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2318 -> 2319
 
 
-        [OpusDB(2318, OpusAppVer.Opus71, 2318, OpusBuild.No)]
+        [OpusDB(2318, OpusAppVer.Opus71, 2318, OPUS.Main.OpusBuild.General)]
         public void Update2318()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.IPLUS_PatientSchool, true);
@@ -528,7 +528,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2319 -> 2320
 
 
-        [OpusDB(2319, OpusAppVer.Opus71, 2319, OpusBuild.No)]
+        [OpusDB(2319, OpusAppVer.Opus71, 2319, OPUS.Main.OpusBuild.General)]
         public void Update2319()
         {
             // The LEFT JOIN makes CustomerHistory rows with no matching Patient get School_ID
@@ -542,7 +542,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2324 -> 2325
 
 
-        [OpusDB(2324, OpusAppVer.Opus71, 2324, OpusBuild.No)]
+        [OpusDB(2324, OpusAppVer.Opus71, 2324, OPUS.Main.OpusBuild.General)]
         public void Update2324()
         {
         }
@@ -552,7 +552,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2325 -> 2326
 
 
-        [OpusDB(2325, OpusAppVer.Opus71, 2325, OpusBuild.No)]
+        [OpusDB(2325, OpusAppVer.Opus71, 2325, OPUS.Main.OpusBuild.General)]
         public void Update2325()
         {
             this.DM.CreateSP("SelectUserPermissionList");
@@ -563,7 +563,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2326 -> 2327
 
 
-        [OpusDB(2326, OpusAppVer.Opus71, 2326, OpusBuild.No)]
+        [OpusDB(2326, OpusAppVer.Opus71, 2326, OPUS.Main.OpusBuild.General)]
         public void Update2326()
         {
 
@@ -577,7 +577,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Tagged IPlus. The body also applies its own licence check before changing anything.
         /// </summary>
-        [OpusDB(2327, OpusAppVer.Opus71, 2327, OpusBuild.IPlus)]
+        [OpusDB(2327, OpusAppVer.Opus71, 2327, OPUS.Main.OpusBuild.General)]
         public void Update2327()
         {
             string sqlQuery = "SELECT COUNT(*) AS NumberOfRows" + Environment.NewLine;
@@ -605,7 +605,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2328 -> 2329
 
 
-        [OpusDB(2328, OpusAppVer.Opus71, 2328, OpusBuild.No)]
+        [OpusDB(2328, OpusAppVer.Opus71, 2328, OPUS.Main.OpusBuild.General)]
         public void Update2328()
         {
 
@@ -616,7 +616,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2329 -> 2330
 
 
-        [OpusDB(2329, OpusAppVer.Opus71, 2329, OpusBuild.No)]
+        [OpusDB(2329, OpusAppVer.Opus71, 2329, OPUS.Main.OpusBuild.General)]
         public void Update2329()
         {
             if (!DM.ObjectExist(ObjectType.Column, "PermissionEntity", "AlternativeDescription"))
@@ -638,7 +638,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2330 -> 2331
 
 
-        [OpusDB(2330, OpusAppVer.Opus71, 2330, OpusBuild.No)]
+        [OpusDB(2330, OpusAppVer.Opus71, 2330, OPUS.Main.OpusBuild.General)]
         public void Update2330()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SMS", "DeletedBooking"))
@@ -652,7 +652,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2331 -> 2332
 
 
-        [OpusDB(2331, OpusAppVer.Opus71, 2331, OpusBuild.No)]
+        [OpusDB(2331, OpusAppVer.Opus71, 2331, OPUS.Main.OpusBuild.General)]
         public void Update2331()
         {
             if (!DM.ObjectExist(ObjectType.Column, "AccountingSystem", "UseDailyCashRecord"))
@@ -687,7 +687,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2332 -> 2333
 
 
-        [OpusDB(2332, OpusAppVer.Opus71, 2332, OpusBuild.No)]
+        [OpusDB(2332, OpusAppVer.Opus71, 2332, OPUS.Main.OpusBuild.General)]
         public void Update2332()
         {
             if (DM.ObjectExist(ObjectType.Column, "FiClaimMessage", "SettlementNumber"))
@@ -703,7 +703,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2337 -> 2338
 
 
-        [OpusDB(2337, OpusAppVer.Opus71, 2337, OpusBuild.No)]
+        [OpusDB(2337, OpusAppVer.Opus71, 2337, OPUS.Main.OpusBuild.General)]
         public void Update2337()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.IPLUS_PatientRelations, true);
@@ -714,7 +714,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2338 -> 2339
 
 
-        [OpusDB(2338, OpusAppVer.Opus71, 2338, OpusBuild.No)]
+        [OpusDB(2338, OpusAppVer.Opus71, 2338, OPUS.Main.OpusBuild.General)]
         public void Update2338()
         {
 
@@ -725,7 +725,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2339 -> 2340
 
 
-        [OpusDB(2339, OpusAppVer.Opus71, 2339, OpusBuild.No)]
+        [OpusDB(2339, OpusAppVer.Opus71, 2339, OPUS.Main.OpusBuild.General)]
         public void Update2339()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.DentistRefferals, true);
@@ -736,7 +736,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2340 -> 2341
 
 
-        [OpusDB(2340, OpusAppVer.Opus71, 2340, OpusBuild.No)]
+        [OpusDB(2340, OpusAppVer.Opus71, 2340, OPUS.Main.OpusBuild.General)]
         public void Update2340()
         {
             
@@ -747,7 +747,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2341 -> 2342
 
 
-        [OpusDB(2341, OpusAppVer.Opus71, 2341, OpusBuild.No)]
+        [OpusDB(2341, OpusAppVer.Opus71, 2341, OPUS.Main.OpusBuild.General)]
         public void Update2341()
         {
             // Only rows still at EcoExport_ID 0 are changed. Rows with any other EcoExport_ID keep
@@ -763,7 +763,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Tagged Munter, unlike the neighbouring steps.
         /// </summary>
-        [OpusDB(2342, OpusAppVer.Opus71, 2342, OpusBuild.Munter)]
+        [OpusDB(2342, OpusAppVer.Opus71, 2342, OPUS.Main.OpusBuild.General)]
         public void Update2342()
         {
             DM.CreateView("ExternalMessageRecipientView");
@@ -774,7 +774,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2346 -> 2347
 
 
-        [OpusDB(2346, OpusAppVer.Opus71, 2346, OpusBuild.No)]
+        [OpusDB(2346, OpusAppVer.Opus71, 2346, OPUS.Main.OpusBuild.General)]
         public void Update2346()
         {
         }
@@ -784,7 +784,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2347 -> 2348
 
 
-        [OpusDB(2347, OpusAppVer.Opus71, 2347, OpusBuild.No)]
+        [OpusDB(2347, OpusAppVer.Opus71, 2347, OPUS.Main.OpusBuild.General)]
         public void Update2347()
         {
         }
@@ -794,7 +794,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2348 -> 2349
 
 
-        [OpusDB(2348, OpusAppVer.Opus71, 2348, OpusBuild.No)]
+        [OpusDB(2348, OpusAppVer.Opus71, 2348, OPUS.Main.OpusBuild.General)]
         public void Update2348()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)OPUS.Main.Entity.IPLUS_PatientReplacement, true);
@@ -808,7 +808,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2349 -> 2350
 
 
-        [OpusDB(2349, OpusAppVer.Opus71, 2349, OpusBuild.No)]
+        [OpusDB(2349, OpusAppVer.Opus71, 2349, OPUS.Main.OpusBuild.General)]
         public void Update2349()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.InvoiceUpdate, true);
@@ -819,7 +819,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2350 -> 2351
 
 
-        [OpusDB(2350, OpusAppVer.Opus71, 2350, OpusBuild.No)]
+        [OpusDB(2350, OpusAppVer.Opus71, 2350, OPUS.Main.OpusBuild.General)]
         public void Update2350()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCodeGroup"],(int) OPUS.Main.DataDB.ItemCodeGroup.VAT_Excepted_Sundsvall,true);
@@ -834,7 +834,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2351 -> 2352
 
 
-        [OpusDB(2351, OpusAppVer.Opus71, 2351, OpusBuild.No)]
+        [OpusDB(2351, OpusAppVer.Opus71, 2351, OPUS.Main.OpusBuild.General)]
         public void Update2351()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], (int)Entity.InvoiceUpdate, true);
@@ -845,7 +845,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2352 -> 2353
 
 
-        [OpusDB(2352, OpusAppVer.Opus71, 2352, OpusBuild.No)]
+        [OpusDB(2352, OpusAppVer.Opus71, 2352, OPUS.Main.OpusBuild.General)]
         public void Update2352()
         {
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], (int)OPUS.Main.Setting.Economy_OnlyExportFreeToProvider, true);
@@ -856,7 +856,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2353 -> 2354
 
 
-        [OpusDB(2353, OpusAppVer.Opus71, 2353, OpusBuild.IPlus)]
+        [OpusDB(2353, OpusAppVer.Opus71, 2353, OPUS.Main.OpusBuild.General)]
         public void Update2353()
         {
             // The economy type is read from the database with the updater's own LoginInfo, so the
@@ -894,7 +894,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2354 -> 2355
 
 
-        [OpusDB(2354, OpusAppVer.Opus71, 2354, OpusBuild.No)]
+        [OpusDB(2354, OpusAppVer.Opus71, 2354, OPUS.Main.OpusBuild.General)]
         public void Update2354()
         {
             if (!DM.ObjectExist(ObjectType.Column, "BusinessActor", "MunterClinicId"))
@@ -913,7 +913,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2355 -> 2356
 
 
-        [OpusDB(2355, OpusAppVer.Opus71, 2355, OpusBuild.IPlus)]
+        [OpusDB(2355, OpusAppVer.Opus71, 2355, OPUS.Main.OpusBuild.General)]
         public void Update2355()
         {
             // Created only when missing, so a rerun leaves existing JournalMotivation data alone.
@@ -927,7 +927,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2356 -> 2357
 
 
-        [OpusDB(2356, OpusAppVer.Opus71, 2356, OpusBuild.IPlus)]
+        [OpusDB(2356, OpusAppVer.Opus71, 2356, OPUS.Main.OpusBuild.General)]
         public void Update2356()
         {
             
@@ -937,7 +937,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2357 -> 2358
 
 
-        [OpusDB(2357, OpusAppVer.Opus71, 2357, OpusBuild.IPlus)]
+        [OpusDB(2357, OpusAppVer.Opus71, 2357, OPUS.Main.OpusBuild.General)]
         public void Update2357()
         {
             if (!DM.ObjectExist(ObjectType.Column, "CountyActor", "AskIfFinalInvoice"))
@@ -959,7 +959,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2358 -> 2359
 
 
-        [OpusDB(2358, OpusAppVer.Opus71, 2358, OpusBuild.IPlus)]
+        [OpusDB(2358, OpusAppVer.Opus71, 2358, OPUS.Main.OpusBuild.General)]
         public void Update2358()
         {
             if (!DM.ObjectExist(ObjectType.Table, "BetalingFinalInvoice","BetalingFinalInvoice"))
@@ -973,7 +973,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2359 -> 2360
 
 
-        [OpusDB(2359, OpusAppVer.Opus71, 2359, OpusBuild.No)]
+        [OpusDB(2359, OpusAppVer.Opus71, 2359, OPUS.Main.OpusBuild.General)]
         public void Update2359()
         {
             // Repeats the two special functions of step 2271 against the current data.
@@ -1007,7 +1007,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2369 -> 2370
 
 
-        [OpusDB(2369, OpusAppVer.Opus71, 2369, OpusBuild.No)]
+        [OpusDB(2369, OpusAppVer.Opus71, 2369, OPUS.Main.OpusBuild.General)]
         public void Update2369()
         {
         }
@@ -1017,7 +1017,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2370 -> 2371
 
 
-        [OpusDB(2370, OpusAppVer.Opus71, 2370, OpusBuild.No)]
+        [OpusDB(2370, OpusAppVer.Opus71, 2370, OPUS.Main.OpusBuild.General)]
         public void Update2370()
         {
             if (!DM.ObjectExist(ObjectType.Column, "SMSSettings", "SMS_SupplierId"))
@@ -1063,7 +1063,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2371 -> 2372
 
 
-        [OpusDB(2371, OpusAppVer.Opus71, 2371, OpusBuild.No)]
+        [OpusDB(2371, OpusAppVer.Opus71, 2371, OPUS.Main.OpusBuild.General)]
         public void Update2371()
         {
         }
@@ -1072,7 +1072,7 @@ namespace OPUS.DataAccess
         #region DataDBVersion 2372 -> 2373
 
 
-        [OpusDB(2372, OpusAppVer.Opus71, 2372, OpusBuild.No)]
+        [OpusDB(2372, OpusAppVer.Opus71, 2372, OPUS.Main.OpusBuild.General)]
         public void Update2372()
         {
         }

@@ -1,6 +1,5 @@
 namespace OPUS.DataAccess
 {
-    using OPUS.Common;
     using OPUS.Data.Main;
     using OPUS.DataAccess.Main;
     using OPUS.Main;
@@ -26,7 +25,7 @@ namespace OPUS.DataAccess
             this._objMSSQLDM = (MSSQLDM)dm;
         }
 
-        [OpusDB(1, OpusAppVer.Opus60, 1, OpusBuild.All)]
+        [OpusDB(1, OpusAppVer.Opus60, 1, OPUS.Main.OpusBuild.General)]
         public void NewUpdate0001_CreateApplication()
         {
             OPUS.Data.Main.ApplicationDS ds = new OPUS.Data.Main.ApplicationDS();
@@ -36,7 +35,7 @@ namespace OPUS.DataAccess
             new ApplicationModifier { LoginInfo = this.MSSQLDM.LoginInfo }.UpdateApplicationToSource(ds);
         }
 
-        [OpusDB(2, OpusAppVer.Opus60, 2, OpusBuild.All)]
+        [OpusDB(2, OpusAppVer.Opus60, 2, OPUS.Main.OpusBuild.General)]
         public void NewUpdate0002_ImportInsuranceList()
         {
             Supply supply = new Supply(this.MSSQLDM.LoginInfo.DBCulture) { 
@@ -45,7 +44,7 @@ namespace OPUS.DataAccess
             supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.Add);
         }
 
-        [OpusDB(3, OpusAppVer.Opus60, 3, OpusBuild.All)]
+        [OpusDB(3, OpusAppVer.Opus60, 3, OPUS.Main.OpusBuild.General)]
         public void NewUpdate0003_ImportFromSupply()
         {
             Supply supply = new Supply(this.MSSQLDM.LoginInfo.DBCulture) { 
@@ -71,7 +70,7 @@ namespace OPUS.DataAccess
             supply.SpecialFunctionUpdateNoBehForm();
         }
 
-        [OpusDB(5, OpusAppVer.Opus60, 5, OpusBuild.All)]
+        [OpusDB(5, OpusAppVer.Opus60, 5, OPUS.Main.OpusBuild.General)]
         public void NewUpdate0005_CreateNewAppointmentbook()
         {
             string cmddDbCommand = "";
@@ -92,7 +91,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL(cmddDbCommand, ref lnErr, ref lsRetErrorMess);
         }
 
-        [OpusDB(6, OpusAppVer.Opus60, 6, OpusBuild.All)]
+        [OpusDB(6, OpusAppVer.Opus60, 6, OPUS.Main.OpusBuild.General)]
         public void NewUpdate0006_ImportFromPriceList()
         {
             Supply supply = new Supply(this.MSSQLDM.LoginInfo.DBCulture) { 
@@ -102,13 +101,13 @@ namespace OPUS.DataAccess
             supply.SpecialFunctionUpdatePlannedCompleted(eSpecialFunctionUpdateOption.Add);
         }
 
-        [OpusDB(7, OpusAppVer.Opus60, 7, OpusBuild.All)]
+        [OpusDB(7, OpusAppVer.Opus60, 7, OPUS.Main.OpusBuild.General)]
         public void NewUpdate0007_CreateSocialInsurance()
         {
             new CustomerModifier { LoginInfo = this.MSSQLDM.LoginInfo }.CreateSocialInsurance();
         }
 
-        [OpusDB(9, OpusAppVer.Opus62, 9, OpusBuild.All)]
+        [OpusDB(9, OpusAppVer.Opus62, 9, OPUS.Main.OpusBuild.General)]
         public void NewUpdate0009_ActivateAudit()
         {
             // The INI table is created when missing so the following insert has a target on a
@@ -123,7 +122,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("IF ((SELECT Count(ID) FROM Audit) IN (0)) INSERT INTO Audit (TimeStamp, ClientId, SessionID, LoginID, TypeID, EventID, SeverityID, Comment, WorkerID, CompanyID, PatientID, TableID, RecordID, CodeID) VALUES (GETDATE(), 0,1,1,1,0,0,'Started Audit',0,0,0,0,0,0)");
         }
 
-        [OpusDB(10, OpusAppVer.Opus62, 1680, OpusBuild.All)]
+        [OpusDB(10, OpusAppVer.Opus62, 1680, OPUS.Main.OpusBuild.General)]
         public void NewUpdate0010_AddPivotRows()
         {
             // Each report source has a fixed GUID; the UPDATE statements below locate their row by
@@ -140,7 +139,7 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("UPDATE PivotGridReportSource SET ColumnMappingXML ='" + OPUS.DataAccess.Staticvalues.PivotBooking_NO().Replace("'", "''") + "' WHERE PivotGridReportSourceGUID = '2C837B18-7495-4357-9AE4-EF8374200B2A' ");
         }
 
-        [OpusDB(11, OpusAppVer.Opus71, 2741, OpusBuild.All)]
+        [OpusDB(11, OpusAppVer.Opus71, 2741, OPUS.Main.OpusBuild.General)]
         public void NewUpdate0011_TBA()
         {
             Supply supply = new Supply(this.MSSQLDM.LoginInfo.DBCulture) { 

@@ -10,20 +10,19 @@ namespace OPUS.DataAccess
     /// CREATE VIEW text, not a change against the previous one, so each range can be built on its
     /// own.
     /// </summary>
-    internal class OpusView
+    internal partial class OpusView
     {
         /// <summary>
         /// This field is shared by every method in the class. Each method must clear it before
         /// appending, or the SQL from an earlier call would be prefixed to the new view.
         /// </summary>
-        private string _commandLine;
 
         /// <summary>
         /// Covers the Denmark build from 0x7b4 (1972) up to 0x824 (2084). The version arguments to
         /// the View constructor below repeat these bounds. Change both together, or the attribute
         /// and the returned View will disagree about the range.
         /// </summary>
-        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x7b4, OpusBuild.Dk, OpusAppVer.Opus71, 0x824)]
+        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x7b4, OPUS.Main.OpusBuild.Denmark, OpusAppVer.Opus71, 0x824)]
         public View ViewBusinessDk2084()
         {
             // The description text is passed through as given. Only the version arguments carry
@@ -82,7 +81,7 @@ namespace OPUS.DataAccess
         /// Covers the Iceland build from 0x7b4 (1972) up to 0x824 (2084). The column list matches
         /// the Denmark method for the same range.
         /// </summary>
-        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x7b4, OpusBuild.Is, OpusAppVer.Opus71, 0x824)]
+        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x7b4, OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus71, 0x824)]
         public View ViewBusinessIs2084()
         {
             View view = new View("Business", OpusAppVer.Opus71, 0x7b4, "[Country: Iceland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 0x824);
@@ -117,7 +116,7 @@ namespace OPUS.DataAccess
         /// Covers the Iceland build from 0x824 (2084) up to 0x955 (2389). Its lower bound equals
         /// the upper bound of the previous Iceland range, so the two ranges chain without a gap.
         /// </summary>
-        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x824, OpusBuild.Is, OpusAppVer.Opus71, 0x955)]
+        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x824, OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus71, 0x955)]
         public View ViewBusinessIs2389()
         {
             View view = new View("Business", OpusAppVer.Opus71, 0x824, "[Country: Iceland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 0x955);
@@ -155,7 +154,7 @@ namespace OPUS.DataAccess
         /// Covers the Norway build from 0x7fd (2045) up to 0x824 (2084). This starts later than the
         /// Denmark and Iceland ranges, which begin at 0x7b4.
         /// </summary>
-        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x7fd, OpusBuild.No, OpusAppVer.Opus71, 0x824)]
+        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x7fd, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0x824)]
         public View ViewBusinessNo2084()
         {
             View view = new View("Business", OpusAppVer.Opus71, 0x7fd, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 0x824);
@@ -191,7 +190,7 @@ namespace OPUS.DataAccess
         /// Covers Norway from 0x824 (2084) up to 0x955 (2389). It chains on from the previous
         /// Norway range.
         /// </summary>
-        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x824, OpusBuild.No, OpusAppVer.Opus71, 0x955)]
+        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x824, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0x955)]
         public View ViewBusinessNo2389()
         {
             View view = new View("Business", OpusAppVer.Opus71, 0x824, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 0x955);
@@ -227,7 +226,7 @@ namespace OPUS.DataAccess
         /// Covers Norway from 0x955 (2389) up to 0x988 (2440). It chains on from the previous
         /// Norway range.
         /// </summary>
-        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x955, OpusBuild.No, OpusAppVer.Opus71, 0x988)]
+        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x955, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0x988)]
         public View ViewBusinessNo2440()
         {
             View view = new View("Business", OpusAppVer.Opus71, 0x955, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 0x988);
@@ -265,7 +264,7 @@ namespace OPUS.DataAccess
         /// Covers Norway from 0x988 (2440) up to 0xa8c (2700). It chains on from the previous
         /// Norway range.
         /// </summary>
-        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x988, OpusBuild.No, OpusAppVer.Opus71, 0xa8c)]
+        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0x988, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xa8c)]
         public View ViewBusinessNo2700()
         {
             View view = new View("Business", OpusAppVer.Opus71, 0x988, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 0xa8c);
@@ -303,7 +302,7 @@ namespace OPUS.DataAccess
         /// Covers Norway from 0xa8c (2700) up to 0xabb (2747). It chains on from the previous
         /// Norway range and is the latest range in this class.
         /// </summary>
-        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0xa8c, OpusBuild.No, OpusAppVer.Opus71, 0xabb)]
+        [OpusDB("Business", 0x2a, OpusAppVer.Opus71, 0xa8c, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 0xabb)]
         public View ViewBusinessNo2747()
         {
             View view = new View("Business", OpusAppVer.Opus71, 0xa8c, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 0xabb);

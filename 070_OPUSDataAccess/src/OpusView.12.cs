@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// 2203 → 2254 → 2288 → 2389 → 2418 → 2447, each from-build matching the previous to-build.
         /// A new version must start at 2447, or the chain has a gap or an overlap.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus71, 1972, OpusBuild.OcDevelopment, OpusAppVer.Opus71, 2084)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 1972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2084)]
         public View ViewBusinessFi2084()
         {
             // The version numbers passed here repeat the attribute (from 1972, to 2084) and must
@@ -76,7 +76,7 @@ namespace OPUS.DataAccess
             return ret;
         }
 
-        [OpusDB("Business", 42, OpusAppVer.Opus71, 2084, OpusBuild.OcDevelopment, OpusAppVer.Opus71, 2203)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2084, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2203)]
         public View ViewBusinessFi2203()
         {
             View ret = new View("Business", OpusAppVer.Opus71, 2084, "[Country: Finland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2203);
@@ -115,7 +115,7 @@ namespace OPUS.DataAccess
             return ret;
         }
 
-        [OpusDB("Business", 42, OpusAppVer.Opus71, 2203, OpusBuild.OcDevelopment, OpusAppVer.Opus71, 2254)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2203, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2254)]
         public View ViewBusinessFi2254()
         {
             View ret = new View("Business", OpusAppVer.Opus71, 2203, "[Country: Finland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2254);
@@ -150,7 +150,7 @@ namespace OPUS.DataAccess
             return ret;
         }
 
-        [OpusDB("Business", 42, OpusAppVer.Opus71, 2254, OpusBuild.OcDevelopment, OpusAppVer.Opus71, 2288)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2254, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2288)]
         public View ViewBusinessFi2288()
         {
             View ret = new View("Business", OpusAppVer.Opus71, 2254, "[Country: Finland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2288);
@@ -187,7 +187,7 @@ namespace OPUS.DataAccess
             return ret;
         }
 
-        [OpusDB("Business", 42, OpusAppVer.Opus71, 2288, OpusBuild.OcDevelopment, OpusAppVer.Opus71, 2389)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2288, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2389)]
         public View ViewBusinessFi2389()
         {
             View ret = new View("Business", OpusAppVer.Opus71, 2288, "[Country: Finland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2389);
@@ -224,7 +224,7 @@ namespace OPUS.DataAccess
             return ret;
         }
 
-        [OpusDB("Business", 42, OpusAppVer.Opus71, 2389, OpusBuild.OcDevelopment, OpusAppVer.Opus71, 2418)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2389, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2418)]
         public View ViewBusinessFi2418()
         {
             View ret = new View("Business", OpusAppVer.Opus71, 2389, "[Country: Finland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2418);
@@ -262,7 +262,7 @@ namespace OPUS.DataAccess
             return ret;
         }
 
-        [OpusDB("Business", 42, OpusAppVer.Opus71, 2418, OpusBuild.OcDevelopment, OpusAppVer.Opus71, 2447)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2418, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2447)]
         public View ViewBusinessFi2447()
         {
             View ret = new View("Business", OpusAppVer.Opus71, 2418, "[Country: Finland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view", OpusAppVer.Opus71, 2447);
@@ -303,7 +303,7 @@ namespace OPUS.DataAccess
         /// The Enterprise view starts from build 0, so this script is the first definition and has
         /// no earlier version to replace. It is marked Discontinued.
         /// </summary>
-        [OpusDB("Enterprise", 45, OpusAppVer.Opus60, 0, OpusBuild.Discontinued, OpusAppVer.Opus60, 1091)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1091)]
         public View ViewEnterprise1091()
         {
             // The description is empty and the target version is 1091, which matches the
@@ -339,7 +339,7 @@ namespace OPUS.DataAccess
             return ret;
         }
 
-        [OpusDB("Guardian", 90, OpusAppVer.Opus60, 0, OpusBuild.Discontinued, OpusAppVer.Opus60, 1060)]
+        [OpusDB("Guardian", 90, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1060)]
         public View ViewGuardian1060()
         {
             // This call uses the constructor without a target version, unlike the others, even

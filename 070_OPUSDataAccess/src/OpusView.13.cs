@@ -1,6 +1,5 @@
 using System;
 
-using Opus.DataAccess;
 
 namespace OPUS.DataAccess
 {
@@ -12,7 +11,7 @@ namespace OPUS.DataAccess
             /// The attribute arguments repeat the range passed to the View constructor below; when
             /// a definition is added or edited, keep both sets equal.
             /// </summary>
-            [OpusDB("Worker", 211, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.NonSpecified, OpusAppVer.Opus60, 1149)]
+            [OpusDB("Worker", 211, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1149)]
             public View Worker1149()
             {
                 // This Worker definition covers builds 0 to 1149 of Opus60. The next definition
@@ -43,7 +42,7 @@ namespace OPUS.DataAccess
                 return view;
             }
 
-            [OpusDB("Worker", 211, OpusAppVer.Opus60, 1149, OPUS.Main.OpusBuild.NonSpecified, OpusAppVer.Opus60, 1321)]
+            [OpusDB("Worker", 211, OpusAppVer.Opus60, 1149, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1321)]
             public View Worker1321()
             {
                 // This definition differs from Worker1149 only in ReseptID, which here comes from
@@ -72,7 +71,7 @@ namespace OPUS.DataAccess
             /// Opus71 build 2911. Compared with RecordTextView1523, it adds only the ListName
             /// column.
             /// </summary>
-            [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 1523, OPUS.Main.OpusBuild.NonSpecified, OpusAppVer.Opus71, 2911)]
+            [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 1523, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2911)]
             public View RecordTextView2911()
             {
                 View view = new View("RecordTextView", OpusAppVer.Opus60, 1523, "", OpusAppVer.Opus71, 2911);
@@ -115,7 +114,7 @@ namespace OPUS.DataAccess
             /// Covers builds 1392 to 1523. Compared with RecordTextView1392, it adds
             /// Insurance3_GUID.
             /// </summary>
-            [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 1392, OPUS.Main.OpusBuild.NonSpecified, OpusAppVer.Opus60, 1523)]
+            [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 1392, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1523)]
             public View RecordTextView1523()
             {
                 View view = new View("RecordTextView", OpusAppVer.Opus60, 1392, "", OpusAppVer.Opus60, 1523);
@@ -148,7 +147,7 @@ namespace OPUS.DataAccess
             /// Covers builds 1197 to 1359. This version has no Insurance2_GUID, Insurance3_GUID or
             /// DiagnosisCode columns, and its last column is Parent_GUID.
             /// </summary>
-            [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 1197, OPUS.Main.OpusBuild.NonSpecified, OpusAppVer.Opus60, 1359)]
+            [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 1197, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1359)]
             public View RecordTextView1359()
             {
                 View view = new View("RecordTextView", OpusAppVer.Opus60, 1197, "", OpusAppVer.Opus60, 1359); 
@@ -182,7 +181,7 @@ namespace OPUS.DataAccess
             /// Covers builds 1359 to 1392. Compared with RecordTextView1359, it adds
             /// Insurance2_GUID and DiagnosisCode.
             /// </summary>
-            [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 1359, OPUS.Main.OpusBuild.NonSpecified, OpusAppVer.Opus60, 1392)]
+            [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 1359, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1392)]
             public View RecordTextView1392()
             {
                 View view = new View("RecordTextView", OpusAppVer.Opus60, 1359, "", OpusAppVer.Opus60, 1392);
@@ -215,7 +214,7 @@ namespace OPUS.DataAccess
             /// TreatmentView is built on top of RecordTextView. RecordTextView has to exist before
             /// this script runs, or CREATE VIEW fails on the unknown object.
             /// </summary>
-            [OpusDB("TreatmentView", 125, OpusAppVer.Opus60, 1118, OPUS.Main.OpusBuild.Opus2000, OpusAppVer.Opus60, 1154)]
+            [OpusDB("TreatmentView", 125, OpusAppVer.Opus60, 1118, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1154)]
             public View TreatmentView1154()
             {
                 View view = new View("TreatmentView", OpusAppVer.Opus60, 1118, "", OpusAppVer.Opus60, 1154);
@@ -301,7 +300,7 @@ namespace OPUS.DataAccess
             /// This view presents company actors in the column layout of the classic patient
             /// record. Columns with no company equivalent are filled with NULL or 0.
             /// </summary>
-            [OpusDB("ClassicPasientCompanyView", 202, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.NonSpecified, OpusAppVer.Opus60, 1167)]
+            [OpusDB("ClassicPasientCompanyView", 202, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1167)]
             public View ClassicPasientCompanyView1167()
             {
                 View view = new View("ClassicPasientCompanyView", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1167); 
@@ -365,7 +364,7 @@ namespace OPUS.DataAccess
             /// This view presents Customer rows with a negative ActorType in the classic patient
             /// layout.
             /// </summary>
-            [OpusDB("ClassicPasientFirmView", 209, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.NonSpecified, OpusAppVer.Opus60, 1167)]
+            [OpusDB("ClassicPasientFirmView", 209, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1167)]
             public View ClassicPasientFirmView1167()
             {
                 View view = new View("ClassicPasientFirmView", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1167);

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// DBManager-function that returns or creates view PriceListWithPriceView. 
         /// </summary>
         /// <returns>A view instance</returns>
-        [OpusDB("PriceListWithPriceView", 105, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus60, 1343)]
+        [OpusDB("PriceListWithPriceView", 105, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1343)]
         public View PriceListWithPriceView1343()
         {
             // The name, version and build values in the View constructor repeat those in the
@@ -46,7 +46,7 @@ namespace OPUS.DataAccess
         /// DBManager-function that returns or creates view ClassicPasientWorkerView. 
         /// </summary>
         /// <returns>A view instance</returns>
-        [OpusDB("ClassicPasientWorkerView", 201, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus60, 1167)]
+        [OpusDB("ClassicPasientWorkerView", 201, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1167)]
         public View ClassicPasientWorkerView1167()
         {
             // No description is given for this view.
@@ -117,7 +117,7 @@ namespace OPUS.DataAccess
         /// DBManager-funcion that returns or creates view ClassicPasientView. 
         /// </summary>
         /// <returns>A view instance</returns>
-        [OpusDB("ClassicPasientView", 200, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus60, 1167)]
+        [OpusDB("ClassicPasientView", 200, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1167)]
         public View ClassicPasientView1167()
         {
             // The constructor arguments mirror the attribute above and must stay in step with it.
@@ -262,7 +262,7 @@ namespace OPUS.DataAccess
         /// DBManager-function that returns or creates view ClassicPasientView for all builds. 
         /// </summary>
         /// <returns>a View instance</returns>
-        [OpusDB("ClassicPasientView", 200, OpusAppVer.Opus60, 1167, OpusBuild.All, OpusAppVer.Opus71, 2941)]
+        [OpusDB("ClassicPasientView", 200, OpusAppVer.Opus60, 1167, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2941)]
         public View ClassicPasientView2941()
         {
             // The version arguments must match the OpusDB attribute on this method.
@@ -400,7 +400,7 @@ namespace OPUS.DataAccess
         /// DBManager-function that returns or creates view ClassicPasientFirmview for all builds.
         /// </summary>
         /// <returns>A View instance</returns>
-        [OpusDB("ClassicPasientFirmView", 209, OpusAppVer.Opus60, 1167, OpusBuild.All, OpusAppVer.Opus71, 2941)]
+        [OpusDB("ClassicPasientFirmView", 209, OpusAppVer.Opus60, 1167, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2941)]
         public View ClassicPasientFirmView2941()
         {
             // The constructor arguments repeat the attribute values.

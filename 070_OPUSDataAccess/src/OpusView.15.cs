@@ -16,7 +16,7 @@ namespace OPUS.DataAccess
     {
 
         #region RecordTextView 1197
-        [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 0, OpusBuild.High, OpusAppVer.Opus60, 1197)]
+        [OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1197)]
         public View RecordTextView1197()
         {
             // The View object repeats the name and build range from the attribute above. Keep both
@@ -58,7 +58,7 @@ namespace OPUS.DataAccess
         #endregion
 
         #region BookingModel 1248
-        [OpusDB("BookingModel", 320, OpusAppVer.Opus60, 0, OpusBuild.High, OpusAppVer.Opus60, 1248)]
+        [OpusDB("BookingModel", 320, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1248)]
         public View BookingModel1248()
         {
             // The third argument is 4 here while the attribute above gives 0. The two are not the
@@ -92,7 +92,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This range starts at build 1247 and ends at 1938.
         /// </summary>
-        [OpusDB("BookingModel", 320, OpusAppVer.Opus60,  1247, OpusBuild.High, OpusAppVer.Opus71, 1938)]
+        [OpusDB("BookingModel", 320, OpusAppVer.Opus60,  1247, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1938)]
         public View BookingModel1938()
         {
             View altero35 = new View("BookingModel", OpusAppVer.Opus60, 1247, "", OpusAppVer.Opus71, 1938);
@@ -124,7 +124,7 @@ namespace OPUS.DataAccess
 		/// The start build 1938 equals the end build of the previous BookingModel version, so the
 		/// ranges join up.
 		/// </summary>
-		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  1938, OpusBuild.High, OpusAppVer.Opus71, 2052)]
+		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  1938, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2052)]
         public View BookingModel2052()
         {
             View altero35 = new View("BookingModel", OpusAppVer.Opus71, 1938, "", OpusAppVer.Opus71, 2052);
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// The start build 2052 equals the end build of the previous BookingModel version.
 		/// </summary>
-		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2052, OpusBuild.High, OpusAppVer.Opus71, 2079)]
+		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2052, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2079)]
         public View BookingModel2079()
         {
             View altero35 = new View("BookingModel", OpusAppVer.Opus71, 2052, "", OpusAppVer.Opus71, 2079);
@@ -185,7 +185,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// The start build 2079 equals the end build of the previous BookingModel version.
 		/// </summary>
-		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2079, OpusBuild.High, OpusAppVer.Opus71, 2120)]
+		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2079, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2120)]
         public View BookingModel2120()
         {
             View altero35 = new View("BookingModel", OpusAppVer.Opus71, 2079, "", OpusAppVer.Opus71, 2120);
@@ -216,7 +216,7 @@ namespace OPUS.DataAccess
 		/// The range in the attribute runs from build 2120 to build 2454. The View below uses the
 		/// same range.
 		/// </summary>
-		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2120, OpusBuild.High, OpusAppVer.Opus71, 2454)]
+		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2120, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2454)]
         public View BookingModel2448()
         {
             View altero35 = new View("BookingModel", OpusAppVer.Opus71, 2120, "", OpusAppVer.Opus71, 2454);
@@ -246,7 +246,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// The start build 2454 equals the end build of the previous BookingModel version.
 		/// </summary>
-		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2454, OpusBuild.High, OpusAppVer.Opus71, 2468)]
+		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2454, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2468)]
         public View BookingModel2468()
         {
             View altero35 = new View("BookingModel", OpusAppVer.Opus71, 2454, "", OpusAppVer.Opus71, 2468);
@@ -278,7 +278,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// The start build 2468 equals the end build of the previous BookingModel version.
 		/// </summary>
-		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2468, OpusBuild.High, OpusAppVer.Opus71, 2547)]
+		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2468, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2547)]
 		public View BookingModel2547()
 		{
 			View altero35 = new View("BookingModel", OpusAppVer.Opus71, 2468, "", OpusAppVer.Opus71, 2547);
@@ -311,7 +311,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// The start build 2547 equals the end build of the previous BookingModel version.
 		/// </summary>
-		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2547, OpusBuild.High, OpusAppVer.Opus71, 2973)]
+		[OpusDB("BookingModel", 320, OpusAppVer.Opus71,  2547, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2973)]
         public View BookingModel2973()
         {
             View altero35 = new View("BookingModel", OpusAppVer.Opus71, 2547, "", OpusAppVer.Opus71, 2973);
@@ -343,7 +343,7 @@ namespace OPUS.DataAccess
 		/// The view is named Business, not ViewBusiness. The method name and the name in the
 		/// attribute differ.
 		/// </summary>
-		[OpusDB("Business", 42, OpusAppVer.Opus60, 1192, OpusBuild.High, OpusAppVer.Opus60, 1250)]
+		[OpusDB("Business", 42, OpusAppVer.Opus60, 1192, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1250)]
         public View ViewBusiness1250()
         {
             View altero35 = new View("Business", OpusAppVer.Opus60, 1192, "", OpusAppVer.Opus60, 1250);
@@ -395,7 +395,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// This is the first ViewPrices version, starting from build 0.
 		/// </summary>
-		[OpusDB("ViewPrices", 106, OpusAppVer.Opus60, 0, OpusBuild.High, OpusAppVer.Opus60, 1309)]
+		[OpusDB("ViewPrices", 106, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1309)]
         public View ViewPrices1309()
         {
             View altero35 = new View("ViewPrices", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus60, 1309);
@@ -424,7 +424,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// The start build 1309 equals the end build of ViewPrices1309.
         /// </summary>
-        [OpusDB("ViewPrices", 106, OpusAppVer.Opus60, 1309, OpusBuild.High, OpusAppVer.Opus60, 1323)]
+        [OpusDB("ViewPrices", 106, OpusAppVer.Opus60, 1309, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1323)]
         public View ViewPrices1323()
         {
             View altero35 = new View("ViewPrices", OpusAppVer.Opus60, 1309, "", OpusAppVer.Opus60, 1323);

@@ -6,7 +6,7 @@ namespace OPUS.DataAccess
 {
     partial class OpusView
     {
-        [OpusDB("ViewPrices", 106, OpusAppVer.Opus60, 1323, OpusBuild.Opus_AllOpus, OpusAppVer.Opus60, 1343)]
+        [OpusDB("ViewPrices", 106, OpusAppVer.Opus60, 1323, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1343)]
         public View ViewPrices1343()
         {
             // The View carries the same name and version numbers as the attribute above it, and
@@ -43,7 +43,7 @@ namespace OPUS.DataAccess
         /// Builds TreatmentView from RecordTextView. The country editions that have a rate table
         /// get its columns through left joins, and the others get NULL placeholder columns.
         /// </summary>
-        [OpusDB("TreatmentView", 125, OpusAppVer.Opus60, 1154, OpusBuild.Opus_NO | OpusBuild.Opus_SE | OpusBuild.Opus_DK | OpusBuild.Opus_FI | OpusBuild.Opus_IS, OpusAppVer.Opus60, 1324)]
+        [OpusDB("TreatmentView", 125, OpusAppVer.Opus60, 1154, OPUS.Main.OpusBuild.Norway | OPUS.Main.OpusBuild.Sweden | OPUS.Main.OpusBuild.Denmark | OPUS.Main.OpusBuild.Finland | OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus60, 1324)]
         public View TreatmentView1324()
         {
             var v = new View("TreatmentView", OpusAppVer.Opus60, 1154, "", OpusAppVer.Opus60, 1324);
@@ -151,10 +151,10 @@ namespace OPUS.DataAccess
         /// Compared with the earlier version, editions without a rate table now also expose
         /// insPriceListGUID. Code reading that column can then rely on it in every build.
         /// </summary>
-        [OpusDB("TreatmentView", 125, OpusAppVer.Opus60, 1324, OpusBuild.Opus_NO | OpusBuild.Opus_SE | OpusBuild.Opus_DK | OpusBuild.Opus_FI | OpusBuild.Opus_IS, OpusAppVer.Opus62, 1597)]
+        [OpusDB("TreatmentView", 125, OpusAppVer.Opus60, 1324, OPUS.Main.OpusBuild.Norway | OPUS.Main.OpusBuild.Sweden | OPUS.Main.OpusBuild.Denmark | OPUS.Main.OpusBuild.Finland | OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus62, 1597)]
         public View TreatmentView1597()
         {
-            var v = new View("TreatmentView", OpusAppVer.Opus60, 1324, "", OpusBuild.Opus_AllOpus, OpusAppVer.Opus60, 1597);
+            var v = new View("TreatmentView", OpusAppVer.Opus60, 1324, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1597);
             string tblName = "";
             string InsCodeCol = "";
             string tblExtCol = "";
@@ -243,10 +243,10 @@ namespace OPUS.DataAccess
         /// Compared with the 1597 version, only the FI edition changes: it adds the HygRefund
         /// column.
         /// </summary>
-        [OpusDB("TreatmentView", 125, OpusAppVer.Opus62, 1597, OpusBuild.Opus_NO | OpusBuild.Opus_SE | OpusBuild.Opus_DK | OpusBuild.Opus_FI | OpusBuild.Opus_IS, OpusAppVer.Opus71, 2065)]
+        [OpusDB("TreatmentView", 125, OpusAppVer.Opus62, 1597, OPUS.Main.OpusBuild.Norway | OPUS.Main.OpusBuild.Sweden | OPUS.Main.OpusBuild.Denmark | OPUS.Main.OpusBuild.Finland | OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus71, 2065)]
         public View TreatmentView2065()
         {
-            var v = new View("TreatmentView", OpusAppVer.Opus60, 1597, "", OpusBuild.Opus_AllOpus, OpusAppVer.Opus60, 2065);
+            var v = new View("TreatmentView", OpusAppVer.Opus60, 1597, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 2065);
             string tblName = "";
             string InsCodeCol = "";
             string tblExtCol = "";
@@ -332,10 +332,10 @@ namespace OPUS.DataAccess
         /// Compared with the 2065 version, the FI edition adds VeteranRefund. The other editions
         /// are unchanged.
         /// </summary>
-        [OpusDB("TreatmentView", 125, OpusAppVer.Opus71, 2065, OpusBuild.Opus_NO | OpusBuild.Opus_SE | OpusBuild.Opus_DK | OpusBuild.Opus_FI | OpusBuild.Opus_IS, OpusAppVer.Opus71, 2302)]
+        [OpusDB("TreatmentView", 125, OpusAppVer.Opus71, 2065, OPUS.Main.OpusBuild.Norway | OPUS.Main.OpusBuild.Sweden | OPUS.Main.OpusBuild.Denmark | OPUS.Main.OpusBuild.Finland | OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus71, 2302)]
         public View TreatmentView2302()
         {
-            var v = new View("TreatmentView", OpusAppVer.Opus71, 2065, "", OpusBuild.Opus_AllOpus, OpusAppVer.Opus71, 2302);
+            var v = new View("TreatmentView", OpusAppVer.Opus71, 2065, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2302);
             string tblName = "";
             string InsCodeCol = "";
             string tblExtCol = "";
@@ -418,10 +418,10 @@ namespace OPUS.DataAccess
         /// Builds TreatmentInsuranceView as a UNION of two selects. The first joins the real
         /// insurance rates. The second returns every record with all insurance columns NULL.
         /// </summary>
-        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus60, 1351, OpusBuild.Opus_NO | OpusBuild.Opus_SE | OpusBuild.Opus_DK | OpusBuild.Opus_FI | OpusBuild.Opus_IS, OpusAppVer.Opus60, 1372)]
+        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus60, 1351, OPUS.Main.OpusBuild.Norway | OPUS.Main.OpusBuild.Sweden | OPUS.Main.OpusBuild.Denmark | OPUS.Main.OpusBuild.Finland | OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus60, 1372)]
         public View TreatmentInsuranceView1372()
         {
-            var v = new View("TreatmentInsuranceView", OpusAppVer.Opus60, 1351, "", OpusBuild.Opus_AllOpus, OpusAppVer.Opus60, 1372);
+            var v = new View("TreatmentInsuranceView", OpusAppVer.Opus60, 1351, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1372);
             string tblName = "";
             string InsCodeCol = "";
             string tblExtCol = "";
@@ -534,10 +534,10 @@ namespace OPUS.DataAccess
         /// Compared with the 1372 version, every edition adds insInsuranceSystem right after
         /// insPriceListGUID. This keeps the column position the same in all builds.
         /// </summary>
-        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus60, 1372, OpusBuild.Opus_NO | OpusBuild.Opus_SE | OpusBuild.Opus_DK | OpusBuild.Opus_FI | OpusBuild.Opus_IS, OpusAppVer.Opus62, 1597)]
+        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus60, 1372, OPUS.Main.OpusBuild.Norway | OPUS.Main.OpusBuild.Sweden | OPUS.Main.OpusBuild.Denmark | OPUS.Main.OpusBuild.Finland | OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus62, 1597)]
         public View TreatmentInsuranceView1597()
         {
-            var v = new View("TreatmentInsuranceView", OpusAppVer.Opus60, 1372, "", OpusBuild.Opus_AllOpus, OpusAppVer.Opus62, 1597);
+            var v = new View("TreatmentInsuranceView", OpusAppVer.Opus60, 1372, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1597);
             string tblName = "";
             string InsCodeCol = "";
             string tblExtCol = "";

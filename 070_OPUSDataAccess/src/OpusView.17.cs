@@ -1,4 +1,3 @@
-using OPUS.DataAccess.DataLayer;
 using OPUS.Main;
 
 namespace OPUS.DataAccess
@@ -14,12 +13,12 @@ namespace OPUS.DataAccess
         /// starts at 2065. The ranges for one view name must stay contiguous so the upgrader can
         /// step a database from one definition to the next.
         /// </summary>
-        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus62, 1597, OpusBuild.OpusDK, OpusAppVer.Opus71, 2065)]
+        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus62, 1597, OPUS.Main.OpusBuild.Denmark, OpusAppVer.Opus71, 2065)]
         public View TreatmentInsuranceView2065()
         {
             // The version pair passed here matches the attribute. If one is changed without the
             // other, the view's recorded range and the range the upgrader selects on will differ.
-            View newView = new View("TreatmentInsuranceView", OpusAppVer.Opus62, 1597, "Adds insurance information (rates, system and codes, as applicable) to RecordTextView", OpusBuild.PlusAll, OpusAppVer.Opus71, 2065);
+            View newView = new View("TreatmentInsuranceView", OpusAppVer.Opus62, 1597, "Adds insurance information (rates, system and codes, as applicable) to RecordTextView", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2065);
 
             string insuranceTable = "";
             string insuranceColumns = "";
@@ -143,12 +142,12 @@ namespace OPUS.DataAccess
         }
 
         //Nedenfor følger blot "kopier" til de nye versioners felter 
-        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus71, 2065, OpusBuild.OpusDK, OpusAppVer.Opus71, 2302)]
+        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus71, 2065, OPUS.Main.OpusBuild.Denmark, OpusAppVer.Opus71, 2302)]
         public View TreatmentInsuranceView2302()
         {
             // Here the range continues from build 2065 to 2302. The Finnish edition adds
             // VeteranRefund to its columns; every other edition keeps the 2065 shape.
-            View newView = new View("TreatmentInsuranceView", OpusAppVer.Opus71, 2065, "", OpusBuild.PlusAll, OpusAppVer.Opus71, 2302);
+            View newView = new View("TreatmentInsuranceView", OpusAppVer.Opus71, 2065, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2302);
 
             string insuranceTable = "";
             string insuranceColumns = "";
@@ -243,7 +242,7 @@ namespace OPUS.DataAccess
         }
 
         //Nedenfor følger blot "kopier" til de nye versioners felter 
-        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus71, 2302, OpusBuild.OpusDK, OpusAppVer.Opus71, 2767)]
+        [OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus71, 2302, OPUS.Main.OpusBuild.Denmark, OpusAppVer.Opus71, 2767)]
         public View TreatmentInsuranceView2767()
         {
             // This range covers build 2302 to 2767. Only the Norwegian insurer edition changes,
@@ -352,10 +351,10 @@ namespace OPUS.DataAccess
         /// This is the first definition of TreatmentInsuranceView2, covering 6.0 build 1367 to
         /// 1372. It exposes no insInsuranceSystem column in any edition.
         /// </summary>
-        [OpusDB("TreatmentInsuranceView2", 127, OpusAppVer.Opus60, 1367, OpusBuild.OpusDK, OpusAppVer.Opus60, 1372)]
+        [OpusDB("TreatmentInsuranceView2", 127, OpusAppVer.Opus60, 1367, OPUS.Main.OpusBuild.Denmark, OpusAppVer.Opus60, 1372)]
         public View TreatmentInsuranceView21372()
         {
-            View newView = new View("TreatmentInsuranceView2", OpusAppVer.Opus60, 1367, "", OpusBuild.PlusAll, OpusAppVer.Opus60, 1372);
+            View newView = new View("TreatmentInsuranceView2", OpusAppVer.Opus60, 1367, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1372);
 
             string insuranceTable = "";
             string insuranceColumns = "";
@@ -452,13 +451,13 @@ namespace OPUS.DataAccess
         }
 
         //Nedenfor følger blot "kopier" til de nye versioners felter 
-        [OpusDB("TreatmentInsuranceView2", 127, OpusAppVer.Opus60, 1372, OpusBuild.OpusDK, OpusAppVer.Opus62, 1597)]
+        [OpusDB("TreatmentInsuranceView2", 127, OpusAppVer.Opus60, 1372, OPUS.Main.OpusBuild.Denmark, OpusAppVer.Opus62, 1597)]
         public View TreatmentInsuranceView21597()
         {
             // The range runs from 6.0 build 1372 to 6.2 build 1597. It adds insInsuranceSystem to
             // every edition, placeholder or joined, so all editions keep the same column
             // positions.
-            View newView = new View("TreatmentInsuranceView2", OpusAppVer.Opus60, 1372, "", OpusBuild.PlusAll, OpusAppVer.Opus62, 1597);
+            View newView = new View("TreatmentInsuranceView2", OpusAppVer.Opus60, 1372, "", OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1597);
 
             string insuranceTable = "";
             string insuranceColumns = "";

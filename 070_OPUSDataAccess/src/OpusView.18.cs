@@ -19,13 +19,13 @@ namespace OPUS.DataAccess
     /// </summary>
     [OpusDB("TreatmentInsuranceView2", 127,
         OpusAppVer.Opus62, 1597,
-        OpusBuild.OpusNo | OpusBuild.OpusSE | OpusBuild.OpusDk | OpusBuild.OpusFi | OpusBuild.OpusIs, OpusAppVer.Opus71, 2065)]
+        OPUS.Main.OpusBuild.Norway | OPUS.Main.OpusBuild.Sweden | OPUS.Main.OpusBuild.Denmark | OPUS.Main.OpusBuild.Finland | OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus71, 2065)]
     public View TreatmentInsuranceView22065()
     {
       View v = new View("TreatmentInsuranceView2",
         OpusAppVer.Opus60, 1367,
         "Adds insurance information (rates, system and codes, as applicable) to RecordTextView",
-        OpusBuild.All, OpusAppVer.Opus71, 2065);
+        OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2065);
 
       string joinTable = "";
       string selectExtraFields = "";
@@ -152,10 +152,10 @@ namespace OPUS.DataAccess
     /// This range starts at Opus71 build 2065, exactly where the previous version ends, so every
     /// build number is covered by only one definition.
     /// </summary>
-    [OpusDB("TreatmentInsuranceView2", 127, OpusAppVer.Opus71, 2065, OpusBuild.OpusNo | OpusBuild.OpusSE | OpusBuild.OpusDk | OpusBuild.OpusFi | OpusBuild.OpusIs, OpusAppVer.Opus71, 2302)]
+    [OpusDB("TreatmentInsuranceView2", 127, OpusAppVer.Opus71, 2065, OPUS.Main.OpusBuild.Norway | OPUS.Main.OpusBuild.Sweden | OPUS.Main.OpusBuild.Denmark | OPUS.Main.OpusBuild.Finland | OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus71, 2302)]
     public View TreatmentInsuranceView22302()
     {
-      View v = new View("TreatmentInsuranceView2", OpusAppVer.Opus71, 2065, "",OpusBuild.All, OpusAppVer.Opus71, 2302);
+      View v = new View("TreatmentInsuranceView2", OpusAppVer.Opus71, 2065, "",OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2302);
       
       string joinTable = "";
       string selectExtraFields = "";
@@ -265,14 +265,14 @@ namespace OPUS.DataAccess
     /// going through RecordTextView, and it has no UNION, so each treatment row appears once for
     /// each matching InsuranceRatesSe row.
     /// </summary>
-    [OpusDB("TreatmentInsuranceView3", 128, OpusAppVer.Opus71, 2618, OpusBuild.OpusSE, OpusAppVer.Opus71, 2911)]
+    [OpusDB("TreatmentInsuranceView3", 128, OpusAppVer.Opus71, 2618, OPUS.Main.OpusBuild.Sweden, OpusAppVer.Opus71, 2911)]
     public View TreatmentInsuranceView32911()
     {
       // The SQL is fixed text with no dependence on CurrentBuild, because it already names the
       // Swedish table InsuranceRatesSe.
       return
         new View("TreatmentInsuranceView3", OpusAppVer.Opus71, 2618, "Optimized View for treatmentinsurance connections in the swedish version.",
-          OpusBuild.All, OpusAppVer.Opus71, 2911)
+          OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2911)
         {
           CommandLine =
             @"CREATE VIEW [dbo].[TreatmentInsuranceView3]
@@ -360,7 +360,7 @@ LEFT OUTER JOIN dbo.Prices P ON PLV.PriceGUID = P.Price_GUID
     /// 1980–2569, 2569–2918. Each end is the next version's start. A new version must start at 2918
     /// to keep the chain unbroken.
     /// </summary>
-    [OpusDB("Customer", 30, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1499)]
+    [OpusDB("Customer", 30, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1499)]
     public View ViewCustomer1499()
     {
       View v = new View("Customer", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1499);
@@ -405,7 +405,7 @@ LEFT OUTER JOIN dbo.Prices P ON PLV.PriceGUID = P.Price_GUID
     /// PhoneView and the postal register are no longer joined from this version on, so the Home,
     /// Work, Fax and Mobile columns are gone from Customer.
     /// </summary>
-    [OpusDB("Customer", 30, OpusAppVer.Opus60, 1499, OpusBuild.All, OpusAppVer.Opus62, 1640)]
+    [OpusDB("Customer", 30, OpusAppVer.Opus60, 1499, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1640)]
     public View ViewCustomer1640()
     {
       View v = new View("Customer", OpusAppVer.Opus60, 1499, "", OpusAppVer.Opus62, 1640);
@@ -433,7 +433,7 @@ LEFT OUTER JOIN dbo.Prices P ON PLV.PriceGUID = P.Price_GUID
     #endregion
 
     #region 1640-1685
-    [OpusDB("Customer", 30, OpusAppVer.Opus62, 1640, OpusBuild.All, OpusAppVer.Opus62, 1685)]
+    [OpusDB("Customer", 30, OpusAppVer.Opus62, 1640, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1685)]
     public View ViewCustomer1685()
     {
       View v = new View("Customer", OpusAppVer.Opus62, 1640, "", OpusAppVer.Opus62, 1685);
@@ -463,7 +463,7 @@ LEFT OUTER JOIN dbo.Prices P ON PLV.PriceGUID = P.Price_GUID
     #endregion
 
     #region 1685-1980
-    [OpusDB("Customer", 30, OpusAppVer.Opus62, 1685, OpusBuild.All, OpusAppVer.Opus71, 1980)]
+    [OpusDB("Customer", 30, OpusAppVer.Opus62, 1685, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1980)]
     public View ViewCustomer1980()
     {
       View v = new View("Customer", OpusAppVer.Opus62, 1685, "", OpusAppVer.Opus71, 1980);
@@ -492,7 +492,7 @@ LEFT OUTER JOIN dbo.Prices P ON PLV.PriceGUID = P.Price_GUID
     #endregion
 
     #region 1980-2569
-    [OpusDB("Customer", 30, OpusAppVer.Opus71, 1980, OpusBuild.All, OpusAppVer.Opus71, 2569)]
+    [OpusDB("Customer", 30, OpusAppVer.Opus71, 1980, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2569)]
     public View ViewCustomer2569()
     {
       // This version adds CustomerActor.AlternativeID. The SQL is otherwise identical to the
@@ -523,7 +523,7 @@ LEFT OUTER JOIN dbo.Prices P ON PLV.PriceGUID = P.Price_GUID
     #endregion
 
     #region 2569-2918
-    [OpusDB("Customer", 30, OpusAppVer.Opus71, 2569, OpusBuild.All, OpusAppVer.Opus71, 2918)]
+    [OpusDB("Customer", 30, OpusAppVer.Opus71, 2569, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2918)]
     public View ViewCustomer2918()
     {
       View v = new View("Customer", OpusAppVer.Opus71, 2569, "Collects customer information by joining Address, MainActor and CustomerActor. Yields contact information, clinic and employee ties. etc (50 fields)", OpusAppVer.Opus71, 2918);
@@ -565,7 +565,7 @@ LEFT OUTER JOIN dbo.Prices P ON PLV.PriceGUID = P.Price_GUID
     /// Registered for the UK build only. Its start build, 1279, differs from the region label above
     /// it.
     /// </summary>
-    [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OpusBuild.OpusUk, OpusAppVer.Opus62, 1499)]
+    [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1499)]
     public View ViewBusiness1499()
     {
       View v = new View("Business", OpusAppVer.Opus60, 1279, "", OpusAppVer.Opus62, 1499);

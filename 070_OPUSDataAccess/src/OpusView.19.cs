@@ -1,6 +1,4 @@
-using OPUS.Forms;
 using OPUS.Main;
-using OPUS.UserProtocol;
 using System.Windows.Forms;
 using System.Data.SqlClient;
 
@@ -14,7 +12,7 @@ namespace OPUS.DataAccess
         /// and the last version and build. This block is for the Dk edition, Opus60 build 1279
         /// through Opus62 build 1499.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OpusBuild.Dk, OpusAppVer.Opus62, 1499)]
+        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OPUS.Main.OpusBuild.Denmark, OpusAppVer.Opus62, 1499)]
         public View ViewBusinessDk1499()
         {
             // The constructor repeats the version range from the attribute. Every method here
@@ -74,7 +72,7 @@ namespace OPUS.DataAccess
         /// This block is for the Is edition over the same range as the Dk block above, and its
         /// script text is the same.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OpusBuild.Is, OpusAppVer.Opus62, 1499)]
+        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus62, 1499)]
         public View ViewBusinessIs1499()
         {
             // Keep this range equal to the attribute above, Opus60 1279 through Opus62 1499.
@@ -115,7 +113,7 @@ namespace OPUS.DataAccess
         /// This block is for the No edition, with the same range and script as the Dk and Is blocks
         /// for build 1499.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OpusBuild.No, OpusAppVer.Opus62, 1499)]
+        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1499)]
         public View ViewBusinessNo1499()
         {
             View view = new View("Business", OpusAppVer.Opus60, 1279, "", OpusAppVer.Opus62, 1499);
@@ -155,7 +153,7 @@ namespace OPUS.DataAccess
         /// This block is for the Se edition, with the same range and script as the other 1499
         /// blocks.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OpusBuild.Se, OpusAppVer.Opus62, 1499)]
+        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OPUS.Main.OpusBuild.Sweden, OpusAppVer.Opus62, 1499)]
         public View ViewBusinessSe1499()
         {
             View view = new View("Business", OpusAppVer.Opus60, 1279, "", OpusAppVer.Opus62, 1499);
@@ -195,7 +193,7 @@ namespace OPUS.DataAccess
         /// This block is for the Fi edition. It differs from the other 1499 blocks only by the
         /// extra SFNo column.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OpusBuild.Fi, OpusAppVer.Opus62, 1499)]
+        [OpusDB("Business", 42, OpusAppVer.Opus60, 1279, OPUS.Main.OpusBuild.Finland, OpusAppVer.Opus62, 1499)]
         public View ViewBusinessFi1499()
         {
             // Range Opus60 1279 through Opus62 1499, the same as in the attribute.
@@ -237,7 +235,7 @@ namespace OPUS.DataAccess
         /// This block applies to all editions from Opus62 build 1547 through build 1563. The Dk and
         /// Is blocks below cover the same range with their own attributes.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus62, 1547, OpusBuild.All, OpusAppVer.Opus62, 1563)]
+        [OpusDB("Business", 42, OpusAppVer.Opus62, 1547, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1563)]
         public View ViewBusiness1563()
         {
             // Range Opus62 1547 through 1563, matching the attribute. This range starts at 1547,
@@ -281,7 +279,7 @@ namespace OPUS.DataAccess
         /// This block is for the Dk edition, Opus62 1547 through 1563. Its script text equals the
         /// all-editions block above.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus62, 1547, OpusBuild.Dk, OpusAppVer.Opus62, 1563)]
+        [OpusDB("Business", 42, OpusAppVer.Opus62, 1547, OPUS.Main.OpusBuild.Denmark, OpusAppVer.Opus62, 1563)]
         public View ViewBusinessDk1563()
         {
             // Keep in step with the attribute range.
@@ -316,7 +314,7 @@ namespace OPUS.DataAccess
         /// This block is for the Dk edition, Opus62 build 1563 through Opus70 build 1743. It starts
         /// at the build where the previous Dk block ends.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus62, 1563, OpusBuild.Dk, OpusAppVer.Opus70, 1743)]
+        [OpusDB("Business", 42, OpusAppVer.Opus62, 1563, OPUS.Main.OpusBuild.Denmark, OpusAppVer.Opus70, 1743)]
         public View ViewBusinessDk1743()
         {
             // Range Opus62 1563 through Opus70 1743, the same as in the attribute.
@@ -355,7 +353,7 @@ namespace OPUS.DataAccess
         /// This block is for the Is edition, Opus62 1547 through 1563, with the same script as the
         /// all-editions block for this range.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus62, 1547, OpusBuild.Is, OpusAppVer.Opus62, 1563)]
+        [OpusDB("Business", 42, OpusAppVer.Opus62, 1547, OPUS.Main.OpusBuild.Iceland, OpusAppVer.Opus62, 1563)]
         public View ViewBusinessIs1563()
         {
             // Keep equal to the attribute range.

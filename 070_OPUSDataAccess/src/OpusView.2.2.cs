@@ -12,12 +12,12 @@ namespace OPUS.DataAccess
         /// to one body is not added to the others. The Denmark body is the base set that the others
         /// extend.
         /// </summary>
-        [OpusDB("Business", 42, Main.OpusAppVer.Opus71, 2084, Main.OpusBuild.BuildDK)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2084, OPUS.Main.OpusBuild.Denmark)]
         public View ViewBusinessDk()
         {
             // The leading spaces before CREATE VIEW are harmless. SQL Server ignores whitespace
             // ahead of the statement.
-            View view = new View("Business", Main.OpusAppVer.Opus71, 2084, "[Country: Denmark] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");           
+            View view = new View("Business", OpusAppVer.Opus71, 2084, "[Country: Denmark] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");           
             // Every method writes its SQL into the shared _commandLine field, so the field only
             // ever holds the text of the most recently built view. Read the text from the returned
             // View, not from the field.
@@ -57,12 +57,12 @@ namespace OPUS.DataAccess
         /// Iceland uses the Denmark column set plus BusinessActor.ChildAllowance. The build number
         /// in the attribute must match the one passed to the View constructor below.
         /// </summary>
-        [OpusDB("Business", 42, Main.OpusAppVer.Opus71, 2389, Main.OpusBuild.BuildIS)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2389, OPUS.Main.OpusBuild.Iceland)]
         public View ViewBusinessIs()
         {
             // MainActor.* is expanded when the view is created. Columns added to MainActor later
             // only appear after the view is dropped and recreated or refreshed.
-            View view = new View("Business", Main.OpusAppVer.Opus71, 2389, "[Country: Iceland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");           
+            View view = new View("Business", OpusAppVer.Opus71, 2389, "[Country: Iceland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");           
             _commandLine =
                                     "  CREATE VIEW dbo.Business\n" +
                         "AS\n" +
@@ -97,10 +97,10 @@ namespace OPUS.DataAccess
         /// RollbackFeesForCredicare and BellarenCostCenter from EconomySettingActor. All of these
         /// columns must exist in a Norwegian database before this view is created.
         /// </summary>
-        [OpusDB("Business", 42, Main.OpusAppVer.Opus71, 2998, Main.OpusBuild.BuildNO)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2998, OPUS.Main.OpusBuild.Norway)]
         public View ViewBusinessNo()
         {
-            View view = new View("Business", Main.OpusAppVer.Opus71, 2998, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");           
+            View view = new View("Business", OpusAppVer.Opus71, 2998, "[Country: Norway] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");           
             // The same outer-join rule as Denmark applies. A business without a BusinessHelper
             // link still appears, but with NULL economy settings.
             _commandLine =
@@ -137,10 +137,10 @@ namespace OPUS.DataAccess
         /// DefaultTreatmentLocation from BusinessActor, plus BellarenCostCenter. This body is a
         /// verbatim string held in a local variable, so it leaves _commandLine untouched.
         /// </summary>
-        [OpusDB("Business", 42, Main.OpusAppVer.Opus71, 3084, Main.OpusBuild.BuildSE)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 3084, OPUS.Main.OpusBuild.Sweden)]
         public View ViewBusinessSe()
         {
-            View view = new View("Business", Main.OpusAppVer.Opus71, 3084, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");
+            View view = new View("Business", OpusAppVer.Opus71, 3084, "[Country: Sweden] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");
             // The nested "RIGHT OUTER JOIN BusinessActor INNER JOIN MainActor ... ON ..." is the
             // same bracketed join as in the other countries. BusinessActor and MainActor are
             // inner-joined first, and that result is then outer-joined to the economy settings.
@@ -222,10 +222,10 @@ FROM EconomySettingActor
         /// Finland adds SFNo, ChildAllowance and KelaId from BusinessActor. It also adds EKelaFee,
         /// UseEKelaWarnings, UseAdminFee, StandardAdminFee and CardType from EconomySettingActor.
         /// </summary>
-        [OpusDB("Business", 42, Main.OpusAppVer.Opus71, 2447, Main.OpusBuild.BuildFI)]
+        [OpusDB("Business", 42, OpusAppVer.Opus71, 2447, OPUS.Main.OpusBuild.Finland)]
         public View ViewBusinessFi()
         {
-            View view = new View("Business", Main.OpusAppVer.Opus71, 2447, "[Country: Finland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");
+            View view = new View("Business", OpusAppVer.Opus71, 2447, "[Country: Finland] Collects business information, including economysettings, license and contact info etc. Joins EconomySettingActor, MainActor and BusinessActor with the help of BusinessHelper-view");
             _commandLine =
                                     "  CREATE VIEW dbo.Business\n" +
                         "AS\n" +
@@ -260,10 +260,10 @@ FROM EconomySettingActor
         /// the MainActor.* columns as well, so it goes stale whenever MainActor gains or loses a
         /// column.
         /// </summary>
-        [OpusDB("Enterprise", 45, Main.OpusAppVer.Opus71, 3059, Main.OpusBuild.BuildAll)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 3059, OPUS.Main.OpusBuild.General)]
         public View ViewEnterprise()
         {
-            View view = new View("Enterprise", Main.OpusAppVer.Opus71, 3059, "Collects enterprise information by joining MainActor, EnterpriseActor, Address and EconomySettings. (66 fields)");           
+            View view = new View("Enterprise", OpusAppVer.Opus71, 3059, "Collects enterprise information by joining MainActor, EnterpriseActor, Address and EconomySettings. (66 fields)");           
             // The inner join with EnterpriseActor keeps only actors that are enterprises. Economy
             // settings and address are optional and come back NULL when absent. A second Address
             // row for the same actor duplicates the enterprise row.
@@ -293,7 +293,7 @@ FROM         MainActor INNER JOIN
         /// Only this view passes a second version and build pair, and it goes with the "[Obsolete]"
         /// description. Build 0 is the first build number of its version.
         /// </summary>
-        [OpusDB("Contact", 50, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.BuildAll, Main.OpusAppVer.Opus71, 1886)]
+        [OpusDB("Contact", 50, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1886)]
         public View ViewContact()
         {
             View view = new View("Contact", OpusAppVer.Opus60, 0, "[Obsolete] Collects contact information for a MainActor by joining parts of ContactActor and MainActor", OpusAppVer.Opus71, 1886);
@@ -314,12 +314,12 @@ FROM         MainActor INNER JOIN
             return view;
         }
 
-        [OpusDB("Guardian", 90, Main.OpusAppVer.Opus71, 3096, Main.OpusBuild.BuildAll)]
+        [OpusDB("Guardian", 90, OpusAppVer.Opus71, 3096, OPUS.Main.OpusBuild.General)]
         public View ViewGuardian()
         {
             // The inner join with lnkPatientGuardian keeps only actors linked as guardians. A
             // guardian linked to two patients yields two rows, one for each Patient_ID.
-            View view = new View("Guardian", Main.OpusAppVer.Opus71, 3096, "Turns a MainActor into a Guardian (with address) by joining MainActor, Address and lnkPatientGuardian");
+            View view = new View("Guardian", OpusAppVer.Opus71, 3096, "Turns a MainActor into a Guardian (with address) by joining MainActor, Address and lnkPatientGuardian");
             string parentalResponsibility = "";                       
 	        // This fragment is spliced into the SELECT list and must end with a comma, because the
 	        // Address columns follow it. The preceding line also ends with a comma, so setting the
@@ -347,7 +347,7 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
         /// The CROSS JOIN pairs every Price with every price list of Type 1, whether or not a rate
         /// exists for that pair. For example, 200 prices and 3 such lists give 600 rows.
         /// </summary>
-        [OpusDB("PriceListWithPriceView", 105, Main.OpusAppVer.Opus60, 1343, Main.OpusBuild.BuildAll)]
+        [OpusDB("PriceListWithPriceView", 105, OpusAppVer.Opus60, 1343, OPUS.Main.OpusBuild.General)]
         public View PriceListWithPriceView()
         {
             View view = new View("PriceListWithPriceView", OpusAppVer.Opus60, 1343, "Returns every Pricelist with every Price in the database.");
@@ -372,7 +372,7 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
         /// created. If PriceListWithPriceView is dropped and recreated, this view must be recreated
         /// after it.
         /// </summary>
-        [OpusDB("ViewPrices", 106, Main.OpusAppVer.Opus60, 1343, Main.OpusBuild.BuildAll)]
+        [OpusDB("ViewPrices", 106, OpusAppVer.Opus60, 1343, OPUS.Main.OpusBuild.General)]
         public View ViewPrices()
         {
             View view = new View("ViewPrices", OpusAppVer.Opus60, 1343, "Adds current rates and IsPerHour-state to PriceListWithPriceView");
@@ -399,7 +399,7 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
         /// PriceListView is created with an empty description and build 0. Unlike ViewPrices, it
         /// starts from Prices, so only pairs that have a Prices row are returned.
         /// </summary>
-        [OpusDB("PriceListView", 110, Main.OpusAppVer.Opus60, 0, Main.OpusBuild.BuildAll)]
+        [OpusDB("PriceListView", 110, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public View PriceListView()
         {
             View view = new View("PriceListView", OpusAppVer.Opus60, 0, "");
@@ -424,7 +424,7 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
         /// PriceListWithPriceView but without TOP 100 PERCENT, so no ORDER BY may be added to this
         /// body.
         /// </summary>
-        [OpusDB("PriceListView2", 111, Main.OpusAppVer.Opus71, 2618, Main.OpusBuild.BuildSE)]
+        [OpusDB("PriceListView2", 111, OpusAppVer.Opus71, 2618, OPUS.Main.OpusBuild.Sweden)]
         public View PriceListView2()
         {
             View view = new View("PriceListView2", OpusAppVer.Opus71, 2618, "Optimized View for price list queries in the swedish version.");

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
         /// Each method builds one view definition. The name and version numbers in its attribute
         /// match those passed to the View constructor.
         /// </summary>
-        [OpusDB("Booking", 310, OpusAppVer.Opus71, 2061, OpusBuild.All)]
+        [OpusDB("Booking", 310, OpusAppVer.Opus71, 2061, OPUS.Main.OpusBuild.General)]
         public View Booking()
         {
             View view = new View("Booking", OpusAppVer.Opus71, 2061, "View with information from basebookingobject and bookingobject");
@@ -42,7 +42,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("GhostBooking", 315, OpusAppVer.Opus71, 2745, OpusBuild.All)]
+        [OpusDB("GhostBooking", 315, OpusAppVer.Opus71, 2745, OPUS.Main.OpusBuild.General)]
         public View GhostBooking()
         {
             View view = new View("GhostBooking", OpusAppVer.Opus71, 2745, "");
@@ -65,7 +65,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("BookingModel", 320, OpusAppVer.Opus71, 2973, OpusBuild.All)]
+        [OpusDB("BookingModel", 320, OpusAppVer.Opus71, 2973, OPUS.Main.OpusBuild.General)]
         public View BookingModel()
         {
             View view = new View("BookingModel", OpusAppVer.Opus71, 2973, "");
@@ -88,7 +88,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("ViewBookingPeriod", 325, OpusAppVer.Opus60, 0, OpusBuild.All)]
+        [OpusDB("ViewBookingPeriod", 325, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public View ViewBookingPeriod()
         {
             View view = new View("ViewBookingPeriod", OpusAppVer.Opus60, 4, "");
@@ -107,7 +107,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("BookingFromToday", 330, OpusAppVer.Opus71, 1945, OpusBuild.All)]
+        [OpusDB("BookingFromToday", 330, OpusAppVer.Opus71, 1945, OPUS.Main.OpusBuild.General)]
         public View ViewBookingFromToday()
         {
             View view = new View("BookingFromToday", OpusAppVer.Opus71, 1945, "");
@@ -138,7 +138,7 @@ namespace OPUS.DataAccess
         /// 0x14f is 335, so this value follows the 330 of BookingFromToday. Likewise 0x1f4 is 500
         /// and 0x1f6 is 502.
         /// </summary>
-        [OpusDB("PeriodFromToday", 0x14f, OpusAppVer.Opus62, 1780, OpusBuild.All)]
+        [OpusDB("PeriodFromToday", 0x14f, OpusAppVer.Opus62, 1780, OPUS.Main.OpusBuild.General)]
         public View ViewPeriodFromToday()
         {
             View view = new View("PeriodFromToday", OpusAppVer.Opus62, 1780, "");
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("PivotDental", 0x1f4, OpusAppVer.Opus71, 2974, OpusBuild.All)]
+        [OpusDB("PivotDental", 0x1f4, OpusAppVer.Opus71, 2974, OPUS.Main.OpusBuild.General)]
         public View ViewPivotDental()
         {
             View view = new View("PivotDental", OpusAppVer.Opus71, 2974, "");
@@ -232,7 +232,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("PivotEconomy", 0x1f6, OpusAppVer.Opus71, 2974, OpusBuild.All)]
+        [OpusDB("PivotEconomy", 0x1f6, OpusAppVer.Opus71, 2974, OPUS.Main.OpusBuild.General)]
         public View ViewPivotEconomy()
         {
             View view = new View("PivotEconomy", OpusAppVer.Opus71, 2974, "");

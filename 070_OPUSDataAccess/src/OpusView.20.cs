@@ -12,7 +12,7 @@ namespace OPUS.DataAccess
         /// Attribute arguments repeat the View constructor's versions and add the edition. Both
         /// must change together, or the step is registered for one range but reports another.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus62, 1499, OpusBuild.Standard, OpusAppVer.Opus62, 1547)]
+        [OpusDB("Business", 42, OpusAppVer.Opus62, 1499, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1547)]
         public View ViewBusiness1547()
         {
             View oView = new View("Business", OpusAppVer.Opus62, 1499, "", OpusAppVer.Opus62, 1547);

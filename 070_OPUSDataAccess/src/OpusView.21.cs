@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// Opus62 and is defined once per edition flag. The numbers 42, 45 and 90 are passed
         /// through unchanged.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus62, 1499, OpusBuild.nrOfMain, OpusAppVer.Opus62, 1547)]
+        [OpusDB("Business", 42, OpusAppVer.Opus62, 1499, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1547)]
         public View ViewBusinessNo1547()
         {
             View oView = new View(
@@ -62,7 +62,7 @@ namespace OPUS.DataAccess
         /// The view text is identical to the nrOfMain variant. Only the edition flag differs, so a
         /// change to one Business body must be copied to this one as well.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus62, 1499, OpusBuild.nrOfSecondMain, OpusAppVer.Opus62, 1547)]
+        [OpusDB("Business", 42, OpusAppVer.Opus62, 1499, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1547)]
         public View ViewBusinessSe1547()
         {
             View oView = new View(
@@ -97,7 +97,7 @@ namespace OPUS.DataAccess
         /// column. The column list must stay in step with the other editions apart from that
         /// column.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus62, 1499, OpusBuild.nrOfFinnish, OpusAppVer.Opus62, 1547)]
+        [OpusDB("Business", 42, OpusAppVer.Opus62, 1499, OPUS.Main.OpusBuild.Finland, OpusAppVer.Opus62, 1547)]
         public View ViewBusinessFi1547()
         {
             View oView = new View(
@@ -136,7 +136,7 @@ namespace OPUS.DataAccess
         /// should start at the build where the previous one ends, so that no build is left without
         /// a definition or covered twice.
         /// </summary>
-        [OpusDB("Enterprise", 45, OpusAppVer.Opus60, 1091, OpusBuild.nrOfAll, OpusAppVer.Opus62, 1499)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus60, 1091, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1499)]
         public View ViewEnterprise1499()
         {
             View oView = new View(
@@ -172,7 +172,7 @@ namespace OPUS.DataAccess
         /// table. The Home, Work, Fax and Mobile columns disappear, so readers of those columns
         /// only work against the 1091 to 1499 definition.
         /// </summary>
-        [OpusDB("Enterprise", 45, OpusAppVer.Opus62, 1499, OpusBuild.nrOfAll, OpusAppVer.Opus62, 1646)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus62, 1499, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1646)]
         public View ViewEnterprise1646()
         {
             View oView = new View(
@@ -199,7 +199,7 @@ namespace OPUS.DataAccess
             oView.CommandLine = _commandLine;
             return oView;
         }
-        [OpusDB("Enterprise", 45, OpusAppVer.Opus62, 1646, OpusBuild.nrOfAll, OpusAppVer.Opus70, 1743)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus62, 1646, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1743)]
         public View ViewEnterprise1743()
         {
             View oView = new View(
@@ -225,7 +225,7 @@ namespace OPUS.DataAccess
             oView.CommandLine = _commandLine;
             return oView;
         }
-        [OpusDB("Enterprise", 45, OpusAppVer.Opus70, 1743, OpusBuild.nrOfAll, OpusAppVer.Opus71, 1972)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus70, 1743, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1972)]
         public View ViewEnterprise1972()
         {
             View oView = new View(
@@ -254,7 +254,7 @@ namespace OPUS.DataAccess
             return oView;
         }
 
-        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 1972, OpusBuild.nrOfAll, OpusAppVer.Opus71, 2254)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 1972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2254)]
         public View ViewEnterprise2254()
         {
             View oView = new View(
@@ -283,7 +283,7 @@ namespace OPUS.DataAccess
             oView.CommandLine = _commandLine;
             return oView;
         }
-        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 2254, OpusBuild.nrOfAll, OpusAppVer.Opus71, 2440)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 2254, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2440)]
         public View ViewEnterprise2440()
         {
             View oView = new View(
@@ -311,7 +311,7 @@ namespace OPUS.DataAccess
             oView.CommandLine = _commandLine;
             return oView;
         }
-        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 2440, OpusBuild.nrOfAll, OpusAppVer.Opus71, 2972)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 2440, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2972)]
         public View ViewEnterprise2972()
         {
             View oView = new View(
@@ -339,7 +339,7 @@ namespace OPUS.DataAccess
             oView.CommandLine = _commandLine;
             return oView;
         }
-        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 2972, OpusBuild.nrOfAll, OpusAppVer.Opus71, 3059)]
+        [OpusDB("Enterprise", 45, OpusAppVer.Opus71, 2972, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3059)]
         public View ViewEnterprise3059()
         {
             View oView = new View(
@@ -370,7 +370,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Guardian versions chain from 1060 (Opus60) to 1499, then from 1499 to 2445 (Opus71).
         /// </summary>
-        [OpusDB("Guardian", 90, OpusAppVer.Opus60, 1060, OpusBuild.nrOfAll, OpusAppVer.Opus62, 1499)]
+        [OpusDB("Guardian", 90, OpusAppVer.Opus60, 1060, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1499)]
         public View ViewGuardian1499()
         {
             View oView = new View(
@@ -399,7 +399,7 @@ namespace OPUS.DataAccess
             oView.CommandLine = _commandLine;
             return oView;
         }
-        [OpusDB("Guardian", 90, OpusAppVer.Opus62, 1499, OpusBuild.nrOfAll, OpusAppVer.Opus71, 2445)]
+        [OpusDB("Guardian", 90, OpusAppVer.Opus62, 1499, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2445)]
         public View ViewGuardian2445()
         {
             // The description text marks this view as obsolete, but it still carries a valid build

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// 2445 up to Opus71 build 2460. The number 90 is shared by every Guardian definition, so
         /// it keys the view rather than the version.
         /// </summary>
-        [OpusDB("Guardian", 90, OpusAppVer.Opus71, 2445, OpusBuild.All, OpusAppVer.Opus71, 2460)]
+        [OpusDB("Guardian", 90, OpusAppVer.Opus71, 2445, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2460)]
         public View ViewGuardian2460()
         {
             // Keep the name, the start and end versions and builds here equal to the attribute's,
@@ -45,7 +45,7 @@ namespace OPUS.DataAccess
         /// The start (Opus71 build 2460) equals the previous definition's end, so the two Guardian
         /// ranges chain without a gap.
         /// </summary>
-        [OpusDB("Guardian", 90, OpusAppVer.Opus71, 2460, OpusBuild.All, OpusAppVer.Opus71, 3096)]
+        [OpusDB("Guardian", 90, OpusAppVer.Opus71, 2460, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3096)]
         public View ViewGuardian3108()
         {
             View ThisView = new View("Guardian", OpusAppVer.Opus71, 2460, "Turns a MainActor into a Guardian (with address) by joining MainActor, Address and lnkPatientGuardian", OpusAppVer.Opus71, 3096);
@@ -71,7 +71,7 @@ namespace OPUS.DataAccess
         /// The number 201 is shared by both ClassicPasientWorkerView definitions. The range runs
         /// from Opus60 build 1167 to Opus62 build 1500.
         /// </summary>
-        [OpusDB("ClassicPasientWorkerView", 201, OpusAppVer.Opus60, 1167, OpusBuild.All, OpusAppVer.Opus62, 1500)]
+        [OpusDB("ClassicPasientWorkerView", 201, OpusAppVer.Opus60, 1167, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public View ClassicPasientWorkerView1500()
         {
             // The description is empty for this view. The version arguments still have to match
@@ -137,7 +137,7 @@ namespace OPUS.DataAccess
         /// This range starts at Opus62 build 1500, where the previous definition ends, and runs to
         /// Opus71 build 2941.
         /// </summary>
-        [OpusDB("ClassicPasientWorkerView", 201, OpusAppVer.Opus62, 1500, OpusBuild.All, OpusAppVer.Opus71, 2941)]
+        [OpusDB("ClassicPasientWorkerView", 201, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2941)]
         public View ClassicPasientWorkerView2941()
         {
             View ThisView = new View("ClassicPasientWorkerView", OpusAppVer.Opus62, 1500, "", OpusAppVer.Opus71, 2941);
@@ -199,7 +199,7 @@ namespace OPUS.DataAccess
         /// The number 202 is shared by both ClassicPasientCompanyView definitions. The range runs
         /// from Opus60 build 1167 to Opus62 build 1500.
         /// </summary>
-        [OpusDB("ClassicPasientCompanyView", 202, OpusAppVer.Opus60, 1167, OpusBuild.All, OpusAppVer.Opus62, 1500)]
+        [OpusDB("ClassicPasientCompanyView", 202, OpusAppVer.Opus60, 1167, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public View ClassicPasientCompanyView1500()
         {
             View ThisView = new View("ClassicPasientCompanyView", OpusAppVer.Opus60, 1167, "", OpusAppVer.Opus62,1500);
@@ -254,7 +254,7 @@ namespace OPUS.DataAccess
             return ThisView;
         }
 
-        [OpusDB("ClassicPasientCompanyView", 202, OpusAppVer.Opus62, 1500, OpusBuild.All, OpusAppVer.Opus71, 2941)]
+        [OpusDB("ClassicPasientCompanyView", 202, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2941)]
         public View ClassicPasientCompanyView2941()
         {
             View ThisView = new View("ClassicPasientCompanyView", OpusAppVer.Opus62, 1500, "", OpusAppVer.Opus71, 2941);
@@ -311,7 +311,7 @@ namespace OPUS.DataAccess
         /// The number 33 keys the Employee view. The range runs from Opus60 build 0 to Opus62 build
         /// 1500.
         /// </summary>
-        [OpusDB("Employee", 33, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1500)]
+        [OpusDB("Employee", 33, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public View ViewEmployee1500()
         {
             View ThisView = new View("Employee", OpusAppVer.Opus60, 0, "", OpusAppVer.Opus62, 1500);
@@ -346,7 +346,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// The number 310 keys the Booking view, and the range ends at Opus62 build 1505.
         /// </summary>
-        [OpusDB("Booking", 310, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1505)]
+        [OpusDB("Booking", 310, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1505)]
         public View Booking1505()
         {
             View ThisView = new View("Booking", OpusAppVer.Opus60, 4, "", OpusAppVer.Opus62, 1505);
@@ -379,7 +379,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This range runs from Opus62 build 1505, where Booking1505 ends, to build 1526.
         /// </summary>
-        [OpusDB("Booking", 310, OpusAppVer.Opus62, 1505, OpusBuild.All, OpusAppVer.Opus62, 1526)]
+        [OpusDB("Booking", 310, OpusAppVer.Opus62, 1505, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1526)]
         public View Booking1526()
         {
             View ThisView = new View("Booking", OpusAppVer.Opus62, 1505, "", OpusAppVer.Opus62, 1526);

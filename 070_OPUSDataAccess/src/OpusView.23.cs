@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
 		/// also the start build of Booking1945, so the ranges of successive versions meet at that
 		/// build.
 		/// </summary>
-		[OpusDB("Booking", 310, OpusAppVer.Opus62, 1526, OpusBuild.AllVersions, OpusAppVer.Opus62, 1679)]
+		[OpusDB("Booking", 310, OpusAppVer.Opus62, 1526, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1679)]
 		public View Booking1679()
 		{
 			View view = new View("Booking", OpusAppVer.Opus62, 1526, "", OpusAppVer.Opus62, 1679);
@@ -49,7 +49,7 @@ namespace OPUS.DataAccess
         /// This range starts at 1679, where Booking1679 ends, and ends at 1945, where Booking2061
         /// starts.
         /// </summary>
-        [OpusDB("Booking", 310, OpusAppVer.Opus62, 1679, OpusBuild.AllVersions, OpusAppVer.Opus71, 1945)]
+        [OpusDB("Booking", 310, OpusAppVer.Opus62, 1679, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1945)]
         public View Booking1945()
         {
             View view = new View("Booking", OpusAppVer.Opus62, 1679, "View with information from basebookingobject and bookingobject", OpusAppVer.Opus71, 1945);
@@ -77,7 +77,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This is the latest Booking definition shown. Its range ends at build 2061.
         /// </summary>
-        [OpusDB("Booking", 310, OpusAppVer.Opus71, 1945, OpusBuild.AllVersions, OpusAppVer.Opus71, 2061)]
+        [OpusDB("Booking", 310, OpusAppVer.Opus71, 1945, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2061)]
         public View Booking2061()
         {
             View view = new View("Booking", OpusAppVer.Opus71, 1945, "View with information from basebookingobject and bookingobject", OpusAppVer.Opus71, 2061);
@@ -106,7 +106,7 @@ namespace OPUS.DataAccess
         #endregion
         #region Bookingfromtoday
 
-        [OpusDB("BookingFromToday", 330, OpusAppVer.Opus62, 1780, OpusBuild.AllVersions, OpusAppVer.Opus71, 1945)]
+        [OpusDB("BookingFromToday", 330, OpusAppVer.Opus62, 1780, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1945)]
         public View ViewBookingFromToday1945()
         {
             View view = new View("BookingFromToday", OpusAppVer.Opus62, 1780, "", OpusAppVer.Opus71, 1945);
@@ -137,7 +137,7 @@ namespace OPUS.DataAccess
         #endregion
         #region PivotDental
         #region V500
-        [OpusDB("PivotDental", 500, OpusAppVer.Opus70, 1727, OpusBuild.AllVersions, OpusAppVer.Opus71, 2974)]
+        [OpusDB("PivotDental", 500, OpusAppVer.Opus70, 1727, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2974)]
         public View ViewPivotDental2974()
         {
             // These arguments must match the OpusDB attribute above.
@@ -222,7 +222,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Includes DRInvoiced.
         /// </summary>
-        [OpusDB("PivotEconomy", 502, OpusAppVer.Opus70, 1727, OpusBuild.AllVersions, OpusAppVer.Opus71, 2102)]
+        [OpusDB("PivotEconomy", 502, OpusAppVer.Opus70, 1727, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2102)]
         public View ViewPivotEconomy2102()
         {
             // These arguments must match the OpusDB attribute above. The sibling PivotDental view

@@ -89,7 +89,7 @@ namespace OPUS.DataAccess
         /// Applies to all builds, unlike the ExternalMessageRecipientView entries, which apply only
         /// to the Norway build.
         /// </summary>
-        [OpusDB("PatientNormalized", (short)650, OpusAppVer.Opus71, (short)3067, OpusBuild.ALL, OpusAppVer.Opus71, (short)3086)]
+        [OpusDB("PatientNormalized", (short)650, OpusAppVer.Opus71, (short)3067, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)3086)]
         public View ViewPatientNormalized3086()
         {
             var x = new View("PatientNormalized", OpusAppVer.Opus71, (short)3067,

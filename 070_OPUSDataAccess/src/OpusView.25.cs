@@ -1,5 +1,4 @@
 using System;
-using OPUS.GeneralLib;
 using OPUS.BusinessLogic;
 using OPUS.Main;
 using OPUS.General;
@@ -176,7 +175,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// [OBSOLETED] Gets the PhoneFaxView.
         /// </summary>		
-        [OpusDB("PhoneFaxView", 5, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1500)]
+        [OpusDB("PhoneFaxView", 5, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public View PhoneFaxView()
         {
             View objView = new View("PhoneFaxView", OpusAppVer.Opus60, 0, "[Obsolete] Selects all actor IDs and phonenumbers, where phonenumber-type is fax (3)");
@@ -196,7 +195,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// [OBSOLETED] Gets the PhoneHomeView.
         /// </summary>		
-        [OpusDB("PhoneHomeView", 10, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1500)]
+        [OpusDB("PhoneHomeView", 10, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public View PhoneHomeView()
         {
             View objView = new View("PhoneHomeView", OpusAppVer.Opus60, 0, "[Obsolete] Selects all actor IDs and phonenumbers, where phonenumber-type is home-number (2)");
@@ -216,7 +215,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// [OBSOLETED] Gets the PhoneMobileView.
         /// </summary>		
-        [OpusDB("PhoneMobileView", 15, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1500)]
+        [OpusDB("PhoneMobileView", 15, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public View PhoneMobileView()
         {
             View objView = new View("PhoneMobileView", OpusAppVer.Opus60, 0, "[Obsolete] Selects all actor IDs and phonenumbers, where phonenumber-type is mobile (4)");
@@ -236,7 +235,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// [OBSOLETED] Gets the PhoneWorkView.
         /// </summary>		
-        [OpusDB("PhoneWorkView", 20, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1500)]
+        [OpusDB("PhoneWorkView", 20, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public View PhoneWorkView()
         {
             View objView = new View("PhoneWorkView", OpusAppVer.Opus60, 0, "[Obsolete] Selects all actor IDs and phonenumbers, where phonenumber-type is work (1)");
@@ -256,7 +255,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// [OBSOLETED] Gets the PhoneView.
         /// </summary>		
-        [OpusDB("PhoneView", 25, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1500)]
+        [OpusDB("PhoneView", 25, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1500)]
         public View PhoneView()
         {
             View objView = new View("PhoneView", OpusAppVer.Opus60, 0, "[Obsolete] Selects all actor IDs and phonenumbers, where each phonenumber-field is named appropriately");
@@ -276,7 +275,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// [OBSOLETED] Select address information by joining Postadresseregister and Address
         /// </summary>		
-        [OpusDB("AddressView", 28, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus62, 1499)]
+        [OpusDB("AddressView", 28, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1499)]
         public View AddressView()
         {
             View objView = new View("AddressView", OpusAppVer.Opus60, 0, "[Obsolete] Select address information by joining Postadresseregister and Address");
@@ -303,7 +302,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Collects employee information by joining MainActor and EmployeeActor. Details name, employment details, personal settings and more.
         /// </summary>		
-        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2990, OpusBuild.All)]
+        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2990, OPUS.Main.OpusBuild.General)]
         public View ViewEmployeeSimple()
         {
             View objView = new View("EmployeeSimple", OpusAppVer.Opus71, 2990, "Collects employee information by joining MainActor and EmployeeActor. Details name, employment details, personal settings and more.");
@@ -336,7 +335,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Joins EmployeeSimple and Address. Uses all EmployeeSimple fields and most of Address, giving 62 fields total
         /// </summary>		
-        [OpusDB("Employee", 33, OpusAppVer.Opus62, 1500, OpusBuild.All)]
+        [OpusDB("Employee", 33, OpusAppVer.Opus62, 1500, OPUS.Main.OpusBuild.General)]
         public View ViewEmployee()
         {
             View objView = new View("Employee", OpusAppVer.Opus62, 1500, "Joins EmployeeSimple and Address. Uses all EmployeeSimple fields and most of Address, giving 62 fields total");
@@ -359,7 +358,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Collects customer information by joining Address, MainActor and CustomerActor. Yields contact information, clinic and employee ties. etc (50 fields)
         /// </summary>		
-        [OpusDB("Customer", 30, OpusAppVer.Opus71, 2918, OpusBuild.All)]
+        [OpusDB("Customer", 30, OpusAppVer.Opus71, 2918, OPUS.Main.OpusBuild.General)]
         public View ViewCustomer()
         {
             View objView = new View("Customer", OpusAppVer.Opus71, 2918, "Collects customer information by joining Address, MainActor and CustomerActor. Yields contact information, clinic and employee ties. etc (50 fields)");
@@ -401,7 +400,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Combines all fields from Customer and Patient. Adds data to Customer, including risk-assessments, treatment dates, etc (69 fields)
         /// </summary>		
-        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 3061, OpusBuild.All)]
+        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 3061, OPUS.Main.OpusBuild.General)]
         public View ViewBPatient()
         {
             View objView = new View("BPatient", OpusAppVer.Opus71, 3061, "Combines all fields from Customer and Patient. Adds data to Customer, including risk-assessments, treatment dates, etc (69 fields)");
@@ -606,7 +605,7 @@ FROM
         /// Help business-view to determine witch Ecosetting to use (Business Ecosettings or
         /// Enterprise Ecosettings)
         /// </summary>		
-        [OpusDB("BusinessHelper", 41, OpusAppVer.Opus60, 0, OpusBuild.All)]
+        [OpusDB("BusinessHelper", 41, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public View ViewBusinessHelper()
         {
             View objView = new View("BusinessHelper", OpusAppVer.Opus60, 0, "Help business-view to determine witch Ecosetting to use (Business Ecosettings or Enterprise Ecosettings)");

@@ -18,7 +18,7 @@ namespace OPUS.DataAccess
 		/// RecordTextView must exist before TreatmentView and the insurance views, because they
 		/// select from it.
 		/// </summary>
-		[OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 2911, Main.OpusBuild.U32767)]
+		[OpusDB("RecordTextView", 120, OpusAppVer.Opus60, 2911, OPUS.Main.OpusBuild.General)]
         public View RecordTextView()
         {
             var view = new View("RecordTextView", OpusAppVer.Opus60, 2911,
@@ -61,7 +61,7 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
 			return view;
         }
 
-		[OpusDB("TreatmentView", 125, OpusAppVer.Opus71, 2302, Main.OpusBuild.U4 | Main.OpusBuild.U8 | Main.OpusBuild.U16 | Main.OpusBuild.U32 | Main.OpusBuild.U64)]
+		[OpusDB("TreatmentView", 125, OpusAppVer.Opus71, 2302, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public View TreatmentView()
         {
             var view = new View("TreatmentView", OpusAppVer.Opus71, 2302,
@@ -162,7 +162,7 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
             return view;
         }
 
-		[OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus71, 2767, Main.OpusBuild.U4 | Main.OpusBuild.U8 | Main.OpusBuild.U16 | Main.OpusBuild.U32 | Main.OpusBuild.U64)]
+		[OpusDB("TreatmentInsuranceView", 126, OpusAppVer.Opus71, 2767, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public View TreatmentInsuranceView()
         {
             var view = new View("TreatmentInsuranceView", OpusAppVer.Opus71, 2767,
@@ -274,7 +274,7 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
             return view;
         }
 
-		[OpusDB("TreatmentInsuranceView2", 127, OpusAppVer.Opus71, 2302, Main.OpusBuild.U4 | Main.OpusBuild.U8 | Main.OpusBuild.U16 | Main.OpusBuild.U32 | Main.OpusBuild.U64)]
+		[OpusDB("TreatmentInsuranceView2", 127, OpusAppVer.Opus71, 2302, OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General | OPUS.Main.OpusBuild.General)]
         public View TreatmentInsuranceView2()
         {
             var view = new View("TreatmentInsuranceView2", OpusAppVer.Opus71, 2302,
@@ -378,7 +378,7 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
 		/// Registered only for the U8 edition, so its fixed InsuranceRatesSe joins are used only
 		/// where that table is expected.
 		/// </summary>
-		[OpusDB("TreatmentInsuranceView3", 128, OpusAppVer.Opus71, 2911, Main.OpusBuild.U8)]
+		[OpusDB("TreatmentInsuranceView3", 128, OpusAppVer.Opus71, 2911, OPUS.Main.OpusBuild.General)]
 		public View TreatmentInsuranceView3()
 		{
 			// The version number passed here is 2618, while the attribute above says 2911. Which
@@ -425,7 +425,7 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
 			return view;
 		}
 
-		[OpusDB("PermissionIntView", 130, OpusAppVer.Opus60, 0, Main.OpusBuild.U32767)]
+		[OpusDB("PermissionIntView", 130, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
         public View PermissionIntView()
         {
             var view = new View("PermissionIntView", OpusAppVer.Opus60, 0,

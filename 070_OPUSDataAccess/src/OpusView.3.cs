@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
         /// change both together. This range ends at Opus62 build 1679, the same point where
         /// Booking1945 begins, so the Booking definitions follow on without a gap.
         /// </summary>
-        [OpusDB("Booking", 310, OpusAppVer.Opus62, 1526, OpusBuild.Max, OpusAppVer.Opus62, 1679)]
+        [OpusDB("Booking", 310, OpusAppVer.Opus62, 1526, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1679)]
         public View Booking1679()
         {
             // initiating the View
@@ -47,7 +47,7 @@ namespace OPUS.DataAccess
         /// The range starts at Opus62 build 1679, where Booking1679 ends, and runs to Opus71 build
         /// 1945, where Booking2061 begins.
         /// </summary>
-        [OpusDB("Booking", 310, OpusAppVer.Opus62, 1679, OpusBuild.Max, OpusAppVer.Opus71, 1945)]
+        [OpusDB("Booking", 310, OpusAppVer.Opus62, 1679, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1945)]
         public View Booking1945()
         {
             // initiating the View
@@ -79,7 +79,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// The range starts at Opus71 build 1945, where Booking1945 ends.
         /// </summary>
-        [OpusDB("Booking", 310, OpusAppVer.Opus71, 1945, OpusBuild.Max, OpusAppVer.Opus71, 2061)]
+        [OpusDB("Booking", 310, OpusAppVer.Opus71, 1945, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2061)]
         public View Booking2061()
         {
             // initiating the View
@@ -116,7 +116,7 @@ namespace OPUS.DataAccess
         /// The column list and joins match Booking1945, and this range ends at the same build. The
         /// only difference is the date filter.
         /// </summary>
-        [OpusDB("BookingFromToday", 330, OpusAppVer.Opus62, 1780, OpusBuild.Max, OpusAppVer.Opus71, 1945)]
+        [OpusDB("BookingFromToday", 330, OpusAppVer.Opus62, 1780, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1945)]
         public View ViewBookingFromToday1945()
         {
             // initiating the View
@@ -155,7 +155,7 @@ namespace OPUS.DataAccess
         /// Builds one reporting row per Journal entry, with readable labels, date parts, patient
         /// risk fields and names of the linked employee, clinic and user.
         /// </summary>
-        [OpusDB("PivotDental", 500, OpusAppVer.Opus70, 1727, OpusBuild.Max, OpusAppVer.Opus71, 2974)]
+        [OpusDB("PivotDental", 500, OpusAppVer.Opus70, 1727, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2974)]
         public View ViewPivotDental2974()
         {
             // initiating the View
@@ -258,7 +258,7 @@ namespace OPUS.DataAccess
         /// It drops DRICD10 and the JrRestored exclusions, and it filters on billing fields instead
         /// of code ranges.
         /// </summary>
-        [OpusDB("PivotEconomy", 502, OpusAppVer.Opus70, 1727, OpusBuild.Max, OpusAppVer.Opus71, 2102)]
+        [OpusDB("PivotEconomy", 502, OpusAppVer.Opus70, 1727, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2102)]
         public View ViewPivotEconomy2102()
         {
             // initiating the View

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
 	{
 		#region OpusDB ClassicPasientView
 
-		[OpusDB("ClassicPasientView", 200, OpusAppVer.Opus71, 2941, OpusBuild.Inf)]
+		[OpusDB("ClassicPasientView", 200, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General)]
 		public View ClassicPasientView()
 		{
 			View view = new View("ClassicPasientView", OpusAppVer.Opus71, 2941, "Feeds basic patient information to Pasient-view. Preserved for backwards compatibility");
@@ -168,7 +168,7 @@ namespace OPUS.DataAccess
 
 	#region OpusDB ClassicPasientWorkerView
 
-	[OpusDB("ClassicPasientWorkerView", 201, OpusAppVer.Opus71, 2941, OpusBuild.Inf)]
+	[OpusDB("ClassicPasientWorkerView", 201, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General)]
 	public View ClassicPasientWorkerView()
 	{
 		View view = new View("ClassicPasientWorkerView", OpusAppVer.Opus71, 2941, "Feeds employee information to Pasient-view. Preserved for backwards compatibility");
@@ -226,7 +226,7 @@ namespace OPUS.DataAccess
 
 		#region OpusDB ClassicPasientCompanyView
 
-		[OpusDB("ClassicPasientCompanyView", 202, OpusAppVer.Opus71, 2941, OpusBuild.Inf)]
+		[OpusDB("ClassicPasientCompanyView", 202, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General)]
 		public View ClassicPasientCompanyView()
 		{
 			View view = new View("ClassicPasientCompanyView", OpusAppVer.Opus71, 2941, "Feeds business and enterprise information to Pasient-view. Preserved for backwards compatibility");
@@ -284,7 +284,7 @@ namespace OPUS.DataAccess
 
 		#region OpusDB ClassicPasientFirmView
 
-		[OpusDB("ClassicPasientFirmView", 209, OpusAppVer.Opus71, 2941, OpusBuild.Inf)]
+		[OpusDB("ClassicPasientFirmView", 209, OpusAppVer.Opus71, 2941, OPUS.Main.OpusBuild.General)]
 		public View ClassicPasientFirmView()
 		{
 			View view = new View("ClassicPasientFirmView", OpusAppVer.Opus71, 2941, "Feeds entity-represeting-business (e.g FK-actor) information to Pasient-view. Preserved for backwards compatibility");
@@ -340,7 +340,7 @@ namespace OPUS.DataAccess
 
 		#region OpusDB Pasient
 
-		[OpusDB("Pasient", 210, OpusAppVer.Opus60, 0, OpusBuild.Inf)]
+		[OpusDB("Pasient", 210, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public View Pasient()
 		{
 			View view = new View("Pasient", OpusAppVer.Opus60, 0,
@@ -374,7 +374,7 @@ namespace OPUS.DataAccess
 
 		#region OpusDB Worker
 
-		[OpusDB("Worker", 211, OpusAppVer.Opus60, 1321, OpusBuild.Inf)]
+		[OpusDB("Worker", 211, OpusAppVer.Opus60, 1321, OPUS.Main.OpusBuild.General)]
 		public View Worker()
 		{
 			View view = new View("Worker", OpusAppVer.Opus60, 1321,
@@ -406,7 +406,7 @@ namespace OPUS.DataAccess
 
 		#region OpusDB Company
 
-		[OpusDB("Company", 212, OpusAppVer.Opus60, 0, OpusBuild.Inf)]
+		[OpusDB("Company", 212, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General)]
 		public View Company()
 		{
 			View view = new View("Company", OpusAppVer.Opus60, 0,

@@ -10,7 +10,7 @@ namespace OPUS.DataAccess
         /// </summary>
         #region + 7.1.1820
 
-        [OpusDB("GhostBooking", 315, OpusAppVer.Opus71, 1820, OpusBuild.All, OpusAppVer.Opus71, 2745)]
+        [OpusDB("GhostBooking", 315, OpusAppVer.Opus71, 1820, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2745)]
         public View GhostBooking2745()
         {
             // The version pairs passed here repeat those in the OpusDB attribute, so change both
@@ -105,7 +105,7 @@ namespace OPUS.DataAccess
 
         #endregion
 
-        [OpusDB("PatientNormalized", 650, OpusAppVer.Opus71, 3067, OpusBuild.All, OpusAppVer.Opus71, 3086)]
+        [OpusDB("PatientNormalized", 650, OpusAppVer.Opus71, 3067, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3086)]
         public View ViewPatientNormalized3086()
         {
             var view = new View("PatientNormalized", OpusAppVer.Opus71, 3067, "Patient info used for patients merge feature.", OpusAppVer.Opus71, 3086);

@@ -10,22 +10,19 @@ namespace OPUS.DataAccess
     /// The shared _commandLine field is rebuilt from scratch by each method, so one call's SQL
     /// never leaks into the next.
     /// </summary>
-    internal class OpusView
+    internal partial class OpusView
     {
         /// <summary>
         /// This flag is static, so setting it changes every encrypted definition built afterwards,
         /// across all instances. Only the views that test it (PivotBooking, PivotPatient,
         /// ExternalMessageRecipientView) are affected; the others are never encrypted.
         /// </summary>
-        internal static bool SkipEncryption = false;
-        private string _commandLine;
-        public DB DB { get; set; }
 
         /// <summary>
         /// The attribute values must match the View constructor arguments below (name, app version,
         /// build 2974), because both describe the same definition.
         /// </summary>
-        [OpusDB("PivotBooking", (short)506, OpusAppVer.Opus71, (short)2974, OpusBuild.All)]
+        [OpusDB("PivotBooking", (short)506, OpusAppVer.Opus71, (short)2974, OPUS.Main.OpusBuild.General)]
         public View ViewPivotBooking()
         {
             View view;
@@ -102,7 +99,7 @@ namespace OPUS.DataAccess
         /// Same attribute-to-constructor pairing as PivotBooking: id 508, starting at build 2974,
         /// for all country builds.
         /// </summary>
-        [OpusDB("PivotPatient", (short)508, OpusAppVer.Opus71, (short)2974, OpusBuild.All)]
+        [OpusDB("PivotPatient", (short)508, OpusAppVer.Opus71, (short)2974, OPUS.Main.OpusBuild.General)]
         public View ViewPivotPatient()
         {
             View view;
@@ -135,7 +132,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// This view is only for the Tromso country build, starting at build 2342.
         /// </summary>
-        [OpusDB("ExternalMessageRecipientView", 340, OpusAppVer.Opus71, 2342, OpusBuild.Tromso)]
+        [OpusDB("ExternalMessageRecipientView", 340, OpusAppVer.Opus71, 2342, OPUS.Main.OpusBuild.Norway)]
         public View ViewExternalMessageRecipientView()
         {
             View view = new View("ExternalMessageRecipientView", OpusAppVer.Opus71, 2342, "Selects all HER-ID (and equivalent) from DB as Recipient ID. Will exclude any IDs from KithRecipients");
@@ -168,7 +165,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Tromso build only. This view is never encrypted and uses bare "\n" line breaks.
         /// </summary>
-        [OpusDB("CustomerHistoryWithPeriods", 550, OpusAppVer.Opus71, 2632, OpusBuild.Tromso)]
+        [OpusDB("CustomerHistoryWithPeriods", 550, OpusAppVer.Opus71, 2632, OPUS.Main.OpusBuild.Norway)]
         public View CustomerHistoryWithPeriods()
         {
             View view = new View("CustomerHistoryWithPeriods", OpusAppVer.Opus71, 2632, "Help view used by Dental care statistics window for Norway.");
@@ -200,7 +197,7 @@ namespace OPUS.DataAccess
         /// <summary>
         /// Tromso build only and never encrypted.
         /// </summary>
-        [OpusDB("NoInsuranceRates", 600, OpusAppVer.Opus71, 2767, OpusBuild.Tromso)]
+        [OpusDB("NoInsuranceRates", 600, OpusAppVer.Opus71, 2767, OPUS.Main.OpusBuild.Norway)]
         public View NoInsuranceRates()
         {
             View view;
@@ -222,7 +219,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("PatientNormalized", 650, OpusAppVer.Opus71, 3086, OpusBuild.All)]
+        [OpusDB("PatientNormalized", 650, OpusAppVer.Opus71, 3086, OPUS.Main.OpusBuild.General)]
         public View PatientNormalized()
         {
             // This definition is not encrypted. It applies to all country builds from build 3086.
@@ -260,7 +257,7 @@ namespace OPUS.DataAccess
         /// 2531 to 3061. Each range ends at the build where the next one starts, and the attribute
         /// and constructor must carry the same bounds.
         /// </summary>
-        [OpusDB("BPatient", 34, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus71, 2010)]
+        [OpusDB("BPatient", 34, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2010)]
         public View ViewBPatient2010()
         {
             View view;
@@ -283,7 +280,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 2010, OpusBuild.All, OpusAppVer.Opus71, 2531)]
+        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 2010, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2531)]
         public View ViewBPatient2531()
         {
             View view;
@@ -306,7 +303,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 2531, OpusBuild.All, OpusAppVer.Opus71, 3061)]
+        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 2531, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3061)]
         public View ViewBPatient3061()
         {
             View view;
@@ -335,7 +332,7 @@ namespace OPUS.DataAccess
         /// them is created. Their ranges chain 0 to 1089, 1089 to 1998, 1998 to 2475 and 2475 to
         /// 2478.
         /// </summary>
-        [OpusDB("Patient", 37, OpusAppVer.Opus60, 0, OpusBuild.Tromso, OpusAppVer.Opus60, 1089)]
+        [OpusDB("Patient", 37, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus60, 1089)]
         public View ViewPatientNo1089()
         {
             View view;
@@ -356,7 +353,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("Patient", 37, OpusAppVer.Opus60, 1089, OpusBuild.Tromso, OpusAppVer.Opus71, 1998)]
+        [OpusDB("Patient", 37, OpusAppVer.Opus60, 1089, OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus71, 1998)]
         public View ViewPatientNo1998()
         {
             View view;
@@ -376,7 +373,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("Patient", 37, OpusAppVer.Opus71, 1998, OpusBuild.Tromso, OpusAppVer.Opus71, 2475)]
+        [OpusDB("Patient", 37, OpusAppVer.Opus71, 1998, OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus71, 2475)]
         public View ViewPatientNo2475()
         {
             View view;
@@ -395,7 +392,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("Patient", 37, OpusAppVer.Opus71, 2475, OpusBuild.Tromso, OpusAppVer.Opus71, 2478)]
+        [OpusDB("Patient", 37, OpusAppVer.Opus71, 2475, OPUS.Main.OpusBuild.Norway, OpusAppVer.Opus71, 2478)]
         public View ViewPatientNo2478()
         {
             View view;

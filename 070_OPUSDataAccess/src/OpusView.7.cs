@@ -324,7 +324,7 @@ FROM
       /// The versions of EmployeeSimple chain the same way as the Patient views: each starts at the
       /// build where the previous one ends (0, 1127, 1236, 1646 up to 1856).
       /// </summary>
-      [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus60, 0, OpusBuild.UniBase, OpusAppVer.Opus60, 1127)]
+      [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1127)]
       public View ViewEmployeeSimple1127()
       {
          // The description is empty for every EmployeeSimple version.
@@ -355,7 +355,7 @@ FROM
       /// <summary>
       /// Changes from the 1127 version: PrescriptionID is added after ProviderID.
       /// </summary>
-      [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus60, 1127, OpusBuild.UniBase, OpusAppVer.Opus60, 1236)]
+      [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus60, 1127, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1236)]
       public View ViewEmployeeSimple1236()
       {
          View viewObject = new View("EmployeeSimple", OpusAppVer.Opus60, 1127, "", OpusAppVer.Opus60, 1236);
@@ -380,7 +380,7 @@ FROM
       /// Changes from the 1236 version: EmployeeID is dropped from the select list. This version's
       /// range runs from Opus60 build 1236 to Opus62 build 1646.
       /// </summary>
-      [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus60, 1236, OpusBuild.UniBase, OpusAppVer.Opus62, 1646)]
+      [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus60, 1236, OPUS.Main.OpusBuild.General, OpusAppVer.Opus62, 1646)]
       public View ViewEmployeeSimple1646()
       {
          View viewObject = new View("EmployeeSimple", OpusAppVer.Opus60, 1236, "", OpusAppVer.Opus62, 1646);
@@ -407,7 +407,7 @@ FROM
       /// Changes from the 1646 version: OptionalEmployeeNo is added after EmployeeNo. The range
       /// runs from Opus60 build 1646 to Opus71 build 1856.
       /// </summary>
-      [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus60, 1646, OpusBuild.UniBase, OpusAppVer.Opus71, 1856)]
+      [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus60, 1646, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1856)]
       public View ViewEmployeeSimple1856()
       {
          View viewObject = new View("EmployeeSimple", OpusAppVer.Opus60, 1646, "", OpusAppVer.Opus71, 1856);

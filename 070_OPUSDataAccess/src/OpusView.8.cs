@@ -1,6 +1,5 @@
 using OPUS.BusinessLogic;
 using OPUS.Main;
-using OPUS.Resources;
 using Microsoft.SqlServer.Management.Common;
 using Microsoft.SqlServer.Management.Smo;
 using System.Data.Common;
@@ -18,7 +17,7 @@ namespace OPUS.DataAccess
         /// and builds it applies to, and the View constructor repeats the same range. Keep the two
         /// the same whenever either one is edited.
         /// </summary>
-        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 1856, OpusBuild.All, OpusAppVer.Opus71, 1925)]
+        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 1856, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 1925)]
         public View ViewEmployeeSimple1925()
         {
             // This version is built with an empty description string. Later versions pass a text
@@ -54,7 +53,7 @@ namespace OPUS.DataAccess
         /// This range starts at build 1925, which is where ViewEmployeeSimple1925 ends. Each new
         /// EmployeeSimple version starts at the build where the previous one ends.
         /// </summary>
-        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 1925, OpusBuild.All, OpusAppVer.Opus71, 2379)]
+        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 1925, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2379)]
 
         public View ViewEmployeeSimple2379()
         {
@@ -82,7 +81,7 @@ namespace OPUS.DataAccess
             return oView;
         }
 
-        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2379, OpusBuild.All, OpusAppVer.Opus71, 2388)]
+        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2379, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2388)]
 
         public View ViewEmployeeSimple2388()
         {
@@ -109,7 +108,7 @@ namespace OPUS.DataAccess
             return oView;
         }
 
-        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2388, OpusBuild.All, OpusAppVer.Opus71, 2433)]
+        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2388, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2433)]
 
         public View ViewEmployeeSimple2433()
         {
@@ -138,7 +137,7 @@ namespace OPUS.DataAccess
             return oView;
         }
 
-        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2433, OpusBuild.All, OpusAppVer.Opus71, 2512)]
+        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2433, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2512)]
 
         public View ViewEmployeeSimple2512()
         {
@@ -165,7 +164,7 @@ namespace OPUS.DataAccess
             return oView;
         }
 
-        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2512, OpusBuild.All, OpusAppVer.Opus71, 2724)]
+        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2512, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2724)]
 
         public View ViewEmployeeSimple2724()
         {
@@ -193,7 +192,7 @@ namespace OPUS.DataAccess
             return oView;
         }
 
-        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2724, OpusBuild.All, OpusAppVer.Opus71, 2990)]
+        [OpusDB("EmployeeSimple", 32, OpusAppVer.Opus71, 2724, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2990)]
 
         public View ViewEmployeeSimple2990()
         {
@@ -227,7 +226,7 @@ namespace OPUS.DataAccess
         /// Each phone column comes from its own LEFT JOIN on Phone, filtered by PhoneType_ID. The
         /// join keeps a business with no phone of that type, and its column comes out NULL.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus60, 1144)]
+        [OpusDB("Business", 42, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1144)]
 
         public View ViewBusiness1144()
         {
@@ -277,7 +276,7 @@ namespace OPUS.DataAccess
         /// Business versions are not listed in build order, so read the attributes rather than the
         /// method order.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus60, 1250, OpusBuild.All, OpusAppVer.Opus60, 1279)]
+        [OpusDB("Business", 42, OpusAppVer.Opus60, 1250, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1279)]
 
         public View ViewBusiness1279()
         {
@@ -327,7 +326,7 @@ namespace OPUS.DataAccess
         /// This version covers builds 1144 to 1192. It follows straight after ViewBusiness1144,
         /// even though it is written after ViewBusiness1279 in this file.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus60, 1144, OpusBuild.All, OpusAppVer.Opus60, 1192)]
+        [OpusDB("Business", 42, OpusAppVer.Opus60, 1144, OPUS.Main.OpusBuild.General, OpusAppVer.Opus60, 1192)]
 
         public View ViewBusiness1192()
         {
@@ -371,7 +370,7 @@ namespace OPUS.DataAccess
         /// range also starts in Opus62 and ends in Opus70, so it covers more than one application
         /// version.
         /// </summary>
-        [OpusDB("Business", 42, OpusAppVer.Opus62, 1563, OpusBuild.Full, OpusAppVer.Opus70, 1743)]
+        [OpusDB("Business", 42, OpusAppVer.Opus62, 1563, OPUS.Main.OpusBuild.General, OpusAppVer.Opus70, 1743)]
         public View ViewBusiness1743()
         {
             // The description is empty here as well, like the other Business versions shown.

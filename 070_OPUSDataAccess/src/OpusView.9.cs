@@ -10,13 +10,12 @@ namespace OPUS.DataAccess
     /// definition should apply to a given country. The method names end in the upper build number
     /// of their range.
     /// </summary>
-    internal class OpusView
+    internal partial class OpusView
     {
         /// <summary>
         /// This buffer is shared by every method and is reset at the start of each one. Two calls
         /// running at the same time on one instance would mix their SQL text.
         /// </summary>
-        string _commandLine;
 
         #region Business
 

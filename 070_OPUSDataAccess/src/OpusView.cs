@@ -1,21 +1,16 @@
 using System;
-using Opus.EventManager;
 using OPUS;
 using OPUS.Main;
-using PracticeOrganizer;
-using OPUS.Database;
-using Opus.DataAccess.DataOperations;
 
 namespace OPUS.DataAccess
 {
-    internal class OpusView
+    internal partial class OpusView
     {
         /// <summary>
         /// Shared by the methods that build their text piece by piece, so each of them resets it to
         /// an empty string first. Without that reset, a second call on the same instance would
         /// prepend the previous view's text.
         /// </summary>
-        private string _commandLine;
 
         /// <summary>
         /// One of five Business definitions under the same view name and number, differing in build
@@ -266,7 +261,7 @@ FROM EconomySettingActor
             return opusView;
         }
 
-        [OpusDB("Enterprise", (short)45, OpusAppVer.Opus71, (short)3059, OpusBuild.Max)]
+        [OpusDB("Enterprise", (short)45, OpusAppVer.Opus71, (short)3059, OPUS.Main.OpusBuild.General)]
         public View ViewEnterprise()
         {
 
@@ -297,7 +292,7 @@ FROM         MainActor INNER JOIN
             return opusView;
         }
 
-        [OpusDB("Contact", (short)50, OpusAppVer.Opus60, (short)0, OpusBuild.Max, OpusAppVer.Opus71, (short)1886)]
+        [OpusDB("Contact", (short)50, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, (short)1886)]
         public View ViewContact()
         {
             // The description marks this view obsolete. The second version and build pair is
@@ -319,7 +314,7 @@ FROM         MainActor INNER JOIN
             return opusView;
         }
 
-        [OpusDB("Guardian", (short)90, OpusAppVer.Opus71, (short)3096, OpusBuild.Max)]
+        [OpusDB("Guardian", (short)90, OpusAppVer.Opus71, (short)3096, OPUS.Main.OpusBuild.General)]
         public View ViewGuardian()
         {
             // One row per patient and guardian link, so a MainActor who is guardian for two
@@ -348,7 +343,7 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
             return opusView;
         }
 
-        [OpusDB("PriceListWithPriceView", (short)105, OpusAppVer.Opus60, (short)1343, OpusBuild.Max)]
+        [OpusDB("PriceListWithPriceView", (short)105, OpusAppVer.Opus60, (short)1343, OPUS.Main.OpusBuild.General)]
         public View PriceListWithPriceView()
         {
             // Only lists with Type = 1 take part.
@@ -369,7 +364,7 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
             return opusView;
         }
 
-        [OpusDB("ViewPrices", (short)106, OpusAppVer.Opus60, (short)1343, OpusBuild.Max)]
+        [OpusDB("ViewPrices", (short)106, OpusAppVer.Opus60, (short)1343, OPUS.Main.OpusBuild.General)]
         public View ViewPrices()
         {
             // Selects from PriceListWithPriceView, so that view has to exist before this one is
@@ -397,7 +392,7 @@ LEFT OUTER JOIN dbo.Address ON dbo.MainActor.ActorID = dbo.Address.Actor_ID
             return opusView;
         }
 
-        [OpusDB("PriceListView", (short)110, OpusAppVer.Opus60, (short)0, OpusBuild.Max)]
+        [OpusDB("PriceListView", (short)110, OpusAppVer.Opus60, (short)0, OPUS.Main.OpusBuild.General)]
         public View PriceListView()
         {
             View opusView = new View("PriceListView", OpusAppVer.Opus60, (short)0, "");

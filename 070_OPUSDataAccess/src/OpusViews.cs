@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
     {
         #region Internal Views
 
-        [OpusDB("PivotBooking", 506, OpusAppVer.Opus71, 2974, OpusBuild.All)]
+        [OpusDB("PivotBooking", 506, OpusAppVer.Opus71, 2974, OPUS.Main.OpusBuild.General)]
         public View ViewPivotBooking()
         {
             View view = new View("PivotBooking", OpusAppVer.Opus71, 2974, "");
@@ -92,7 +92,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("PivotPatient", 508, OpusAppVer.Opus71, 2974, OpusBuild.All)]
+        [OpusDB("PivotPatient", 508, OpusAppVer.Opus71, 2974, OPUS.Main.OpusBuild.General)]
         public View ViewPivotPatient()
         {
             View view = new View("PivotPatient", OpusAppVer.Opus71, 2974, "");
@@ -204,7 +204,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("PatientNormalized", 650, OpusAppVer.Opus71, 3086, OpusBuild.All)]
+        [OpusDB("PatientNormalized", 650, OpusAppVer.Opus71, 3086, OPUS.Main.OpusBuild.General)]
         public View PatientNormalized()
         {
             View view = new View("PatientNormalized", OpusAppVer.Opus71, 3086, "Patient info used for patients merge feature.");
@@ -242,7 +242,7 @@ namespace OPUS.DataAccess
         /// which is where ViewBPatient2531 starts, and that one ends at 2531, where
         /// ViewBPatient3061 starts. A new definition has to continue the chain from the last end.
         /// </summary>
-        [OpusDB("BPatient", 34, OpusAppVer.Opus60, 0, OpusBuild.All, OpusAppVer.Opus71, 2010)]
+        [OpusDB("BPatient", 34, OpusAppVer.Opus60, 0, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2010)]
         public View ViewBPatient2010()
         {
             View view = new View("BPatient", OpusAppVer.Opus60, 0, "Combines all fields from Customer and Patient. Adds data to Customer, including risk-assessments, treatment dates, etc (67 fields)", OpusAppVer.Opus71, 2010);
@@ -264,7 +264,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 2010, OpusBuild.All, OpusAppVer.Opus71, 2531)]
+        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 2010, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 2531)]
         public View ViewBPatient2531()
         {
             View view = new View("BPatient", OpusAppVer.Opus71, 2010, "Combines all fields from Customer and Patient. Adds data to Customer, including risk-assessments, treatment dates, etc (67 fields)", OpusAppVer.Opus71, 2531);
@@ -284,7 +284,7 @@ namespace OPUS.DataAccess
             return view;
         }
 
-        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 2531, OpusBuild.All, OpusAppVer.Opus71, 3061)]
+        [OpusDB("BPatient", 34, OpusAppVer.Opus71, 2531, OPUS.Main.OpusBuild.General, OpusAppVer.Opus71, 3061)]
         public View ViewBPatient3061()
         {
             View view = new View("BPatient", OpusAppVer.Opus71, 2531, "Combines all fields from Customer and Patient. Adds data to Customer, including risk-assessments, treatment dates, etc (68 fields)", OpusAppVer.Opus71, 3061);

@@ -19,7 +19,7 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// The build defaults to osrAll until a row is checked.
 		/// </summary>
-		private OpusBuild _build = OpusBuild.osrAll; 
+		private OpusBuild _build = OPUS.Main.OpusBuild.General; 
 		private OpusAppVer _appVer; 
 		private short _dbVer; 
 		private OpusAppVer _expAppVer; 

@@ -3,7 +3,6 @@ using System.Collections;
 using Microsoft.SqlServer.Management.Common;
 using Microsoft.SqlServer.Management.Smo;
 using OPUS.Main; 
-using OPUSProj.DataAccess; 
 using OPUS.General; 
 
 namespace OPUS.DataAccess 

@@ -10,7 +10,6 @@ using OPUS.DataAccess.Main;
 using OPUS.DataAccess.Scheduler;
 using OPUS.DataAccess.Dental;
 using OPUS.DataAccess.Dental.Health;
-using OPUS.DataAccess.Measurements;
 
 namespace OPUS.DataAccess.ExportImport
 {
@@ -896,12 +895,12 @@ namespace OPUS.DataAccess.ExportImport
 
             for (int i = 0; i < ds.Tables["Journal"].Rows.Count; i++)
             {
-                if (Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["Kode"]) == PatientCodeL || Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["Kode"]) == PatientCodeR)
+                if (OPUS.General.Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["Kode"]) == PatientCodeL || OPUS.General.Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["Kode"]) == PatientCodeR)
                 {
                     // A null RefTBID comes back from NotDBNullInt as whatever value that helper
                     // gives for null, so it can end up in the list. Duplicates are dropped by
                     // addIntToList.
-                    addIntToList(ref customersID, Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["RefTBID"]));
+                    addIntToList(ref customersID, OPUS.General.Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["RefTBID"]));
                 }
             }
 
@@ -919,7 +918,7 @@ namespace OPUS.DataAccess.ExportImport
                 // non-empty string form, so rows without a reference never add an empty entry to
                 // the list.
                 if (ds.Tables["Journal"].Rows[i]["KODE"] != DBNull.Value &&
-                        Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["KODE"]) == 29400 &&
+                        OPUS.General.Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["KODE"]) == 29400 &&
                             ds.Tables["Journal"].Rows[i]["REFTBID"].ToString() != "")
                 {
                     if (sb.Length > 0)

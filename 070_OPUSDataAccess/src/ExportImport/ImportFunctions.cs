@@ -2030,7 +2030,7 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
                 row = ds.Tables["PatientImport"].Rows[i];
                 errCount = 0;
 
-                if (Functions.NotDBNullString(row["Firstname"]) == "" || Functions.NotDBNullString(row["LastName"]) == "")
+                if (OPUS.General.Functions.NotDBNullString(row["Firstname"]) == "" || OPUS.General.Functions.NotDBNullString(row["LastName"]) == "")
                 {
                     errCount += 1;
                 }
@@ -2050,7 +2050,7 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
             // The third character decides the sex by parity: even gives 2, odd gives 1. For
             // example, "4805…" has '0' there and gives 2. Values of three characters or fewer, or
             // with a non-digit there, give 0.
-            if (value.Length > 3 && Functions.IsInteger(value.Substring(2, 1)))
+            if (value.Length > 3 && OPUS.General.Functions.IsInteger(value.Substring(2, 1)))
             {
                 if (int.Parse(value.Substring(2, 1)) % 2 == 0)
                 {
@@ -2216,7 +2216,7 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
             for (int i = 0; i < ds.Tables["Journal"].Rows.Count; i++) {
                 row = ds.Tables["Journal"].Rows[i];
                 errCount = 0;
-                if (Functions.NotDBNullString(row["Tekst"]) == "") {
+                if (OPUS.General.Functions.NotDBNullString(row["Tekst"]) == "") {
                     errCount += 1;
                 }
                 if (row["Dato"] == System.DBNull.Value) {
@@ -2245,7 +2245,7 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
                 if (patientWasImported(ref ds, (int)ds.Tables["Journal"].Rows[i]["PID"])) {
                     RowId = objJournalFetcher.checkIfRowExists(ds.Tables["Journal"].Rows[i]);
                     ds.Tables["Journal"].Rows[i]["ExistingRow"] = RowId.Tables["Journal"].Rows.Count;
-                    if (Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["ErrorCode"]) == 0) {
+                    if (OPUS.General.Functions.NotDBNullInt(ds.Tables["Journal"].Rows[i]["ErrorCode"]) == 0) {
                         if (RowId.Tables["Journal"].Rows.Count == 0) {
                             ds.Tables["Journal"].Rows[i]["ID"] = newID;
                             ds.Tables["Journal"].Rows[i].AcceptChanges();
@@ -2347,7 +2347,7 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
             {
                 if (bookingWasImported(ref ds, (int)ds.Tables["Period"].Rows[i]["Booking_ID"]))
                 {
-                    if (Functions.NotDBNullInt(ds.Tables["Period"].Rows[i]["ErrorCode"]) == 0)
+                    if (OPUS.General.Functions.NotDBNullInt(ds.Tables["Period"].Rows[i]["ErrorCode"]) == 0)
                     {
                         ds.Tables["Period"].Rows[i]["PeriodID"] = newID;
                         ds.Tables["Period"].Rows[i].AcceptChanges();
@@ -2680,9 +2680,9 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
             }
             for (int i = 0; i < ds.Tables["Patient"].Rows.Count; i++)
             {
-                if (Functions.NotDBNullInt(ds.Tables["Patient"].Rows[i]["ActorID"]) == ActorID)
+                if (OPUS.General.Functions.NotDBNullInt(ds.Tables["Patient"].Rows[i]["ActorID"]) == ActorID)
                 {
-                    return Functions.NotDBNullBool(ds.Tables["Patient"].Rows[i]["Imported"]);
+                    return OPUS.General.Functions.NotDBNullBool(ds.Tables["Patient"].Rows[i]["Imported"]);
                 }
             }
             return false;
@@ -2695,9 +2695,9 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
             }
             for (int i = 0; i < ds.Tables["Booking"].Rows.Count; i++)
             {
-                if (Functions.NotDBNullInt(ds.Tables["Booking"].Rows[i]["BookingID"]) == bookingID)
+                if (OPUS.General.Functions.NotDBNullInt(ds.Tables["Booking"].Rows[i]["BookingID"]) == bookingID)
                 {
-                    return Functions.NotDBNullBool(ds.Tables["Booking"].Rows[i]["Imported"]);
+                    return OPUS.General.Functions.NotDBNullBool(ds.Tables["Booking"].Rows[i]["Imported"]);
                 }
             }
             return false;
@@ -2712,7 +2712,7 @@ INSERT INTO NoNAV08072019Import (User_ID, Business_ID, Employee_ID, Patient_ID, 
             {
                 if ((Guid)ds.Tables["Recall"].Rows[i]["RecallGUID"] == RecallGUID)
                 {
-                    return Functions.NotDBNullBool(ds.Tables["Recall"].Rows[i]["Imported"]);
+                    return OPUS.General.Functions.NotDBNullBool(ds.Tables["Recall"].Rows[i]["Imported"]);
                 }
             }
             return false;

@@ -1,0 +1,152 @@
+// Typed seed tables of the predefined data (OpusDBPredef): each table's own columns as the
+// stored procedures and fetchers name them, then the version columns DBModifier leaves out
+// of the insert (AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer).
+using System;
+using System.Data;
+
+namespace OPUS.DataAccess
+{
+	[Serializable]
+	public partial class DSVAT : DataSet
+	{
+		public DSVAT()
+		{
+			DataSetName = "DSVAT";
+			Tables.Add(new VATDataTable());
+		}
+
+		public VATDataTable VAT
+		{
+			get { return (VATDataTable)Tables["VAT"]; }
+		}
+
+		[Serializable]
+		public class VATDataTable : DataTable
+		{
+			public VATDataTable() : base("VAT")
+			{
+				Columns.Add("VATID", typeof(int));
+				Columns.Add("VATName", typeof(string));
+				Columns.Add("VATValue", typeof(decimal));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["VATID"] };
+			}
+
+			public DataRow AddVATRow(int VATID, string VATName, decimal VATValue, short AppVer, short DBVer, int OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add(VATID, VATName, VATValue, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+	}
+
+	[Serializable]
+	public partial class DSTreatmentColour : DataSet
+	{
+		public DSTreatmentColour()
+		{
+			DataSetName = "DSTreatmentColour";
+			Tables.Add(new TreatmentColourDataTable());
+		}
+
+		public TreatmentColourDataTable TreatmentColour
+		{
+			get { return (TreatmentColourDataTable)Tables["TreatmentColour"]; }
+		}
+
+		[Serializable]
+		public class TreatmentColourDataTable : DataTable
+		{
+			public TreatmentColourDataTable() : base("TreatmentColour")
+			{
+				Columns.Add("TreatmentColourID", typeof(int));
+				Columns.Add("ColourCode", typeof(string));
+				Columns.Add("ColourName", typeof(string));
+				Columns.Add("PrintOutText", typeof(string));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["TreatmentColourID"] };
+			}
+
+			public DataRow AddTreatmentColourRow(int TreatmentColourID, string ColourCode, string ColourName, string PrintOutText, short AppVer, short DBVer, int OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add(TreatmentColourID, ColourCode, ColourName, PrintOutText, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+	}
+
+	[Serializable]
+	public partial class Measurement : DataSet
+	{
+		public Measurement()
+		{
+			DataSetName = "Measurement";
+			Tables.Add(new MeasurementDataTable());
+		}
+
+		[Serializable]
+		public class MeasurementDataTable : DataTable
+		{
+			public MeasurementDataTable() : base("Measurement")
+			{
+				Columns.Add("MeasurementID", typeof(int));
+				Columns.Add("MeasurementName", typeof(string));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["MeasurementID"] };
+			}
+
+			public DataRow AddMeasurementRow(int MeasurementID, string MeasurementName, short AppVer, short DBVer, int OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add(MeasurementID, MeasurementName, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+	}
+
+	[Serializable]
+	public partial class DSSTBPatientGroups : DataSet
+	{
+		public DSSTBPatientGroups()
+		{
+			DataSetName = "DSSTBPatientGroups";
+			Tables.Add(new STBPatientGroupsDataTable());
+		}
+
+		public STBPatientGroupsDataTable STBPatientGroups
+		{
+			get { return (STBPatientGroupsDataTable)Tables["STBPatientGroups"]; }
+		}
+
+		[Serializable]
+		public class STBPatientGroupsDataTable : DataTable
+		{
+			public STBPatientGroupsDataTable() : base("STBPatientGroups")
+			{
+				Columns.Add("STBPatientGroupsID", typeof(int));
+				Columns.Add("Code", typeof(string));
+				Columns.Add("Text", typeof(string));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["STBPatientGroupsID"] };
+			}
+
+			public DataRow AddSTBPatientGroupsRow(int STBPatientGroupsID, string Code, string Text, short AppVer, short DBVer, int OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add(STBPatientGroupsID, Code, Text, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+	}
+
+}

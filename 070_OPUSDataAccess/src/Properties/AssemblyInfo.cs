@@ -1,0 +1,4 @@
+using System.Runtime.CompilerServices;
+
+// The tests reach the schema objects and the data manager, which are internal.
+[assembly: InternalsVisibleTo("DataAccess.Tests")]
