@@ -2,7 +2,7 @@ using System.Threading;
 using System.Threading.Tasks;
 using Microsoft.AspNetCore.Mvc;
 using Rallavik.Service.ApplicationServices.Features.Payment;
-using Rallavik.Service.ApplicationServices.Features.Payment.GetTerminalInfo;
+using static Rallavik.Service.ApplicationServices.Features.Payment.GetTerminalInfo;
 using Rallavik.Service.ApplicationServices.Features.Payment.Model;
 using Rallavik.Service.ApplicationServices.Features.PayTerminals;
 

@@ -1,8 +1,8 @@
 using System.Threading;
 using System.Threading.Tasks;
 using Microsoft.AspNetCore.Mvc;
-using Rallavik.Service.ApplicationServices.Features.Pki.GetPkiCertificate;
-using Rallavik.Service.ApplicationServices.Features.Pki.SignMessage;
+using static Rallavik.Service.ApplicationServices.Features.Pki.GetPkiCertificate;
+using static Rallavik.Service.ApplicationServices.Features.Pki.SignMessage;
 using Rallavik.Service.Domain.Features.Pki;
 
 namespace Rallavik.Service.Wpf.Controllers;

@@ -1,6 +1,6 @@
 using Microsoft.AspNetCore.Mvc;
 using Rallavik.Service.ApplicationServices.Features.Printer.Interfaces;
-using Rallavik.Service.ApplicationServices.Features.Printer.PrintFile;
+using static Rallavik.Service.ApplicationServices.Features.Printer.PrintFile;
 
 namespace Rallavik.Service.Wpf.Controllers;
 
