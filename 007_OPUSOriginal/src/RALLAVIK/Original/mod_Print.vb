@@ -4,7 +4,7 @@ Option Explicit On
 Imports OPUS.Original
 Imports ADODB
 Imports OPUS.UI.General
-Imports OPUS.Original
+Imports RALLAVIK.Original
 
 Namespace Global.OPUS.Original
 Module mod_Print
@@ -194,8 +194,8 @@ err_Renamed:
 	Private Function GetProviderText() As String
 		Dim ls As String
 
-		Dim c As RALLAVIK.[Global].OpusGlobal
-		c = RALLAVIK.[Global].OpusGlobal.Instance()
+		Dim c As OPUS.[Global].OpusGlobal
+		c = OPUS.[Global].OpusGlobal.Instance()
 		ls = c.ActiveEmployee.DisplayedTitleFirstNameLastName
 		ls = ls & vbNewLine & c.ActiveBusiness.CompanyName
 		ls = ls & vbNewLine & c.ActiveBusiness.Address1
