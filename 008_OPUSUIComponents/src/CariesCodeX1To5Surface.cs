@@ -1,7 +1,6 @@
 using System;
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Enums;
-using OPUS.BusinessLogic.BusinessEntity;
 using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;

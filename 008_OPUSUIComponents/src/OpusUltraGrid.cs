@@ -2,6 +2,7 @@ using System.ComponentModel;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.UI.General;
+using ColumnStyle = Infragistics.Win.UltraWinGrid.ColumnStyle;
 namespace OPUS.UI.Components {
 	/// <summary>
 	/// User control that places an UltraGrid under a text box that mirrors the active cell. It adds

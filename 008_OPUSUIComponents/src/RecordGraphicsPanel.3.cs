@@ -8,8 +8,6 @@ using dsCommonTableAdapters = OPUS.Common.dsCommonTableAdapters;
 using OPUS.General;
 using OPUS.UI.General;
 using Infragistics.Win.UltraWinExplorerBar;
-using OpusGlobal;
-using OpusGlobal.ExceptionHandling;
 
 namespace OPUS.UI.Components
 {

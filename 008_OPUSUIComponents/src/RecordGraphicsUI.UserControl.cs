@@ -6,10 +6,7 @@ using System.Drawing.Imaging;
 using System.Windows.Forms;
 using System.Drawing.Printing;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.DataTypes;
 using OPUS.BusinessLogic.Enums;
-using OPUS.UI.Windows;
-using OPUS.BusinessLogic.Classes;
 
 #endregion
 

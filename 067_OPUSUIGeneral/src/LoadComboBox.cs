@@ -2,12 +2,10 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Windows.Forms;
-using Opus.DataAccess;
 using OPUS.Data.Main;
+using OPUS.Data.Scheduler;
 using OPUS.Global;
 using OPUS.Main;
-using OPUS.UI.Help;
-using OPUS.UI.Scheduler.Main;
 
 namespace OPUS.UI.General
 {

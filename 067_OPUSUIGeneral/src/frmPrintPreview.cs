@@ -1,7 +1,6 @@
 using OPUS.BusinessLogic;
 using OPUS.UI;
 using C1.Win.C1TrueDBGrid;
-using OpusGlobal;
 using System;
 using System.Drawing;
 using System.Windows.Forms;
@@ -11,7 +10,7 @@ using Microsoft.VisualBasic;
 using System.ComponentModel;
 namespace OPUS.UI.General
 {
-	public class frmPrintPreview: OPUS.UI.frmBase
+	public class frmPrintPreview: OPUS.UI.General.frmBase
 	{
         #region Properties
 

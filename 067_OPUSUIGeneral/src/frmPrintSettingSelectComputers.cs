@@ -5,7 +5,6 @@ using System.Data;
 using System.Drawing;
 using System.Windows.Forms;
 using OPUS.BusinessLogic.DA;
-using OPUS.Forms.UI.Controls;
 using OPUS.General;
 using OPUS.Global;
 using OPUS.UI.General.Properties;

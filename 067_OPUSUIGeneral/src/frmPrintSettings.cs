@@ -5,7 +5,6 @@ using System.Windows.Forms;
 using System.Resources;
 using OPUS.Global;
 using OPUS.Main;
-using OpusAdmin;
 using OPUS.UI.General.Properties;
 using System.Drawing;
 namespace OPUS.UI.General

@@ -12,7 +12,6 @@ using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win.UltraWinGrid.ExcelExport;
 
 using OPUS.Core;
-using OPUS.Core.DTO.ReportGenerator;
 using OPUS.UI.General.Reports;
 
 #endregion

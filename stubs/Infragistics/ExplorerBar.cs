@@ -174,6 +174,7 @@ namespace Infragistics.Win.UltraWinExplorerBar
                 else if (group != null) { ActiveGroup = group; GroupClick?.Invoke(this, new GroupEventArgs(group)); }
             };
             tree.AfterExpand += (s, e) => { if (!rebuilding && e.Node.Tag is UltraExplorerBarGroup g) { g.Expanded = true; GroupExpanded?.Invoke(this, new GroupEventArgs(g)); } };
+            tree.BeforeCollapse += (s, e) => { if (!rebuilding && e.Node.Tag is UltraExplorerBarGroup g && GroupCollapsing != null) { var ce = new CancelableGroupEventArgs(g); GroupCollapsing(this, ce); e.Cancel = ce.Cancel; } };
             tree.AfterCollapse += (s, e) => { if (!rebuilding && e.Node.Tag is UltraExplorerBarGroup g) { g.Expanded = false; GroupCollapsed?.Invoke(this, new GroupEventArgs(g)); } };
             tree.MouseMove += (s, e) =>
             {
@@ -214,6 +215,7 @@ namespace Infragistics.Win.UltraWinExplorerBar
         public event GroupEventHandler GroupClick;
         public event GroupEventHandler GroupExpanded;
         public event GroupEventHandler GroupCollapsed;
+        public event CancelableGroupEventHandler GroupCollapsing;
 
         /// <summary>Shows the visible groups and items again.</summary>
         internal void Rebuild()

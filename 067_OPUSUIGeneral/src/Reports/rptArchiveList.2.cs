@@ -2,7 +2,6 @@ using System;
 using System.ComponentModel;
 using DataDynamics.ActiveReports;
 using DataDynamics.ActiveReports.Document;
-using OPUS.BusinessLogic.Logic_classes.Administration;
 
 namespace OPUS.UI.General.Reports
 {
@@ -2443,149 +2442,25 @@ namespace OPUS.UI.General.Reports
         /// column headers. Its height of 1.2 leaves room for the header row at Top 1, which is 0.2
         /// high.
         /// </summary>
-        private DataDynamics.ActiveReports.PageHeader pageHeader;
-        private DataDynamics.ActiveReports.Label header;
-        private DataDynamics.ActiveReports.Label headerPrintedDate;
-        private DataDynamics.ActiveReports.Label headerResponsibleEmployee;
-        private DataDynamics.ActiveReports.Label lblEmployeeNo;
-        private DataDynamics.ActiveReports.Label lblCustomerNo;
-        private DataDynamics.ActiveReports.Label lblLastName;
-        private DataDynamics.ActiveReports.Label lblFirstName;
-        private DataDynamics.ActiveReports.Label lblPersonalNo;
-        private DataDynamics.ActiveReports.Label lblWork;
-        private DataDynamics.ActiveReports.Label lblHome;
-        private DataDynamics.ActiveReports.Label lblBookingDate;
-        private DataDynamics.ActiveReports.Label lblBookingEmployee;
-        private DataDynamics.ActiveReports.Label lblRecallEmployeeNo;
-        private DataDynamics.ActiveReports.Label lblRecallBusinessName;
-        private DataDynamics.ActiveReports.Label lblNextRecall;
-        private DataDynamics.ActiveReports.Label lblRecallInterval;
-        private DataDynamics.ActiveReports.Label lblBookingDuration;
-        private DataDynamics.ActiveReports.Label lblSchedulerText;
-        private DataDynamics.ActiveReports.Label lblRecallTag;
-        private DataDynamics.ActiveReports.Label lblNotes;
-        private DataDynamics.ActiveReports.Label lblEmail;
-        private DataDynamics.ActiveReports.Label lblAddress1;
-        private DataDynamics.ActiveReports.Label lblCity;
-        private DataDynamics.ActiveReports.Label lblPostalCode;
-        private DataDynamics.ActiveReports.Label lblProfession;
-        private DataDynamics.ActiveReports.Label lblSchool;
-        private DataDynamics.ActiveReports.Label lblShowHealthgroup;
-        private DataDynamics.ActiveReports.Label lblGuardianName1;
-        private DataDynamics.ActiveReports.Label lblExaminationDate;
-        private DataDynamics.ActiveReports.Label lblBWDate;
-        private DataDynamics.ActiveReports.Label lblRejected;
-        private DataDynamics.ActiveReports.Label lblAbsent;
-        private DataDynamics.ActiveReports.Label lblExamined;
-        private DataDynamics.ActiveReports.Label lblCompleted;
-        private DataDynamics.ActiveReports.Label lblOI;
-        private DataDynamics.ActiveReports.Label lblCPITN;
-        private DataDynamics.ActiveReports.Label lblST;
-        private DataDynamics.ActiveReports.Label lblDT;
-        private DataDynamics.ActiveReports.Label lblMT;
-        private DataDynamics.ActiveReports.Label lblFT;
-        private DataDynamics.ActiveReports.Label lblDMFT;
-        private DataDynamics.ActiveReports.Label lblDMFST;
-        private DataDynamics.ActiveReports.Label lblRisk;
-        private DataDynamics.ActiveReports.Label lblLastCariesRisk;
-        private DataDynamics.ActiveReports.Label lblLastParodontitisRisk;
-        private DataDynamics.ActiveReports.Label lblLastTechnicalRisk;
-        private DataDynamics.ActiveReports.Label lblLastGeneralRisk;
-        private DataDynamics.ActiveReports.Label lblLastSubscriptionRisk;
-        private DataDynamics.ActiveReports.Label lblCompanyName;
-        private DataDynamics.ActiveReports.Label lblMobile;
-        private DataDynamics.ActiveReports.Label headerPeriod;
-        private DataDynamics.ActiveReports.Label lblBirthDate;
-        private DataDynamics.ActiveReports.Label lblDisplayedPersonalNo;
-        private DataDynamics.ActiveReports.Label lblHomeName;
-        private DataDynamics.ActiveReports.Label lblSectionName;
-        private DataDynamics.ActiveReports.Label lblConnectedCounty;
         /// <summary>
         /// One row per record. Its height of 0.21 fits the 0.2-high text boxes, so any value longer
         /// than the box is cut off at the box edge rather than growing the row.
         /// </summary>
-        private DataDynamics.ActiveReports.Detail detail;
-        private DataDynamics.ActiveReports.TextBox txtEmployeeNo;
-        private DataDynamics.ActiveReports.TextBox txtCustomerNo;
-        private DataDynamics.ActiveReports.TextBox txtLastName;
-        private DataDynamics.ActiveReports.TextBox txtFirstName;
-        private DataDynamics.ActiveReports.TextBox txtPersonalNo;
-        private DataDynamics.ActiveReports.TextBox txtWork;
-        private DataDynamics.ActiveReports.TextBox txtHome;
-        private DataDynamics.ActiveReports.TextBox txtBookingDate;
-        private DataDynamics.ActiveReports.TextBox txtBookingEmployee;
-        private DataDynamics.ActiveReports.TextBox txtRecallEmployeeNo;
-        private DataDynamics.ActiveReports.TextBox txtRecallBusinessName;
-        private DataDynamics.ActiveReports.TextBox txtNextRecall;
-        private DataDynamics.ActiveReports.TextBox txtRecallInterval;
-        private DataDynamics.ActiveReports.TextBox txtBookingDuration;
-        private DataDynamics.ActiveReports.TextBox txtSchedulerText;
-        private DataDynamics.ActiveReports.TextBox txtRecallTag;
-        private DataDynamics.ActiveReports.TextBox txtNotes;
-        private DataDynamics.ActiveReports.TextBox txtEmail;
-        private DataDynamics.ActiveReports.TextBox txtAddress1;
-        private DataDynamics.ActiveReports.TextBox txtCity;
-        private DataDynamics.ActiveReports.TextBox txtPostalCode;
-        private DataDynamics.ActiveReports.TextBox txtProfession;
-        private DataDynamics.ActiveReports.TextBox txtSchool;
-        private DataDynamics.ActiveReports.TextBox txtShowHealthgroup;
-        private DataDynamics.ActiveReports.TextBox txtGuardianName;
-        private DataDynamics.ActiveReports.TextBox txtExaminationDate;
-        private DataDynamics.ActiveReports.TextBox txtBWDate;
-        private DataDynamics.ActiveReports.TextBox txtRejected;
-        private DataDynamics.ActiveReports.TextBox txtAbsent;
-        private DataDynamics.ActiveReports.TextBox txtExamined;
-        private DataDynamics.ActiveReports.TextBox txtCompleted;
-        private DataDynamics.ActiveReports.TextBox txtOI;
-        private DataDynamics.ActiveReports.TextBox txtCPITN;
-        private DataDynamics.ActiveReports.TextBox txtST;
-        private DataDynamics.ActiveReports.TextBox txtDT;
-        private DataDynamics.ActiveReports.TextBox txtMT;
-        private DataDynamics.ActiveReports.TextBox txtFT;
-        private DataDynamics.ActiveReports.TextBox txtDMFT;
-        private DataDynamics.ActiveReports.TextBox txtDMFST;
-        private DataDynamics.ActiveReports.TextBox txtRisk;
-        private DataDynamics.ActiveReports.TextBox txtLastCariesRisk;
-        private DataDynamics.ActiveReports.TextBox txtLastParodontitisRisk;
-        private DataDynamics.ActiveReports.TextBox txtLastTechnicalRisk;
-        private DataDynamics.ActiveReports.TextBox txtLastGeneralRisk;
-        private DataDynamics.ActiveReports.TextBox txtLastSubscriptionRisk;
-        private DataDynamics.ActiveReports.TextBox txtCompanyName;
-        private DataDynamics.ActiveReports.TextBox txtMobile;
-        private DataDynamics.ActiveReports.TextBox txtBirthDate;
-        private DataDynamics.ActiveReports.TextBox txtDisplayedPersonalNo;
-        private DataDynamics.ActiveReports.TextBox txtHomeName;
-        private DataDynamics.ActiveReports.TextBox txtSectionName;
-        private DataDynamics.ActiveReports.TextBox txtConnectedCounty;
-        private DataDynamics.ActiveReports.PageFooter pageFooter;
-        private DataDynamics.ActiveReports.GroupHeader groupHeader1;
         /// <summary>
         /// Prints once after all detail rows and holds the Total, Patients and Revisions labels at
         /// Left 0, 1 and 2.
         /// </summary>
-        private DataDynamics.ActiveReports.GroupFooter groupFooter1;
-        private DataDynamics.ActiveReports.Label headerSummaryNoOf;
-        private DataDynamics.ActiveReports.Label headerTotalPatients;
-        private DataDynamics.ActiveReports.Label headerTotalRev;
         /// <summary>
         /// Second guardian column at Left 52. It shares the header text "GuardianName" with
         /// lblGuardianName1.
         /// </summary>
-        private DataDynamics.ActiveReports.Label lblGuardianName2;
-        private DataDynamics.ActiveReports.TextBox txtGuardianName2;
-        private DataDynamics.ActiveReports.Label lblLevel;
-        private DataDynamics.ActiveReports.TextBox txtLevel;
         /// <summary>
         /// The control's Name is lblQueueName, not lblQueueCategory, so a lookup by name must use
         /// lblQueueName.
         /// </summary>
-        private DataDynamics.ActiveReports.Label lblQueueCategory;
-        private DataDynamics.ActiveReports.TextBox txtQueueCategory;
         /// <summary>
         /// Its data comes from the field STBPatientGroup, without the _ID suffix.
         /// </summary>
-        private DataDynamics.ActiveReports.TextBox txtSTBPatientGroup_ID;
-        private DataDynamics.ActiveReports.Label lblSTBPatientGroup_ID;
         #endregion
 
     }
