@@ -17,7 +17,7 @@ namespace OPUS.UI.Components
             base()
         {
             _codeX = 0;
-            _oCode = (byte)PaintStyle.oKodeKaries;
+            _oCode = PaintStyle.oKodeKaries;
         }
 
         public override void DrawSurface(ref Graphics g)

@@ -19,7 +19,7 @@ namespace OPUS.UI.Components
             base()
         {
             _codeX = codeX;
-            _oCode = (byte)PaintStyle.oKodeKaries;
+            _oCode = PaintStyle.oKodeKaries;
             _isConverted = false;
         }
 

@@ -17,7 +17,7 @@ namespace OPUS.UI.Components
             base()
         {
             _codeX = 0;
-            _oCode = (byte)PaintStyle.oKodeManglende;
+            _oCode = PaintStyle.oKodeManglende;
             _isConverted = false;
         }
 

@@ -36,7 +36,7 @@ namespace OPUS.UI.Components
             base()
         {
             _codeX = 3;
-            _oCode = (byte)PaintStyle.oKodeEx;
+            _oCode = PaintStyle.oKodeEx;
             _isConverted = false;
             // The flag is assigned twice; both lines set it to false.
             _isConverted = false;

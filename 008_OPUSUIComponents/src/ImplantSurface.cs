@@ -21,7 +21,7 @@ namespace OPUS.UI.Components
             base()
         {
             _codeX = 0;
-            _oCode = (byte)PaintStyle.oKodeImplantat;
+            _oCode = PaintStyle.oKodeImplantat;
             _isInserted = false;
         }
 

@@ -24,7 +24,7 @@ namespace OPUS.UI.Components
             base()
         {
             _codeX = 0;
-            _oCode = (byte)PaintStyle.oKodeMelketann;
+            _oCode = PaintStyle.oKodeMelketann;
             _isInserted = false;
         }
 

@@ -18,7 +18,7 @@ namespace OPUS.UI.Components
             base()
         {
             _codeX = 0;
-            _oCode = (byte)PaintStyle.oKodeManglende;
+            _oCode = PaintStyle.oKodeManglende;
             _isConverted = false;
         }
 

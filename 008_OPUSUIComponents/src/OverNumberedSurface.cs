@@ -22,7 +22,7 @@ namespace OPUS.UI.Components
         {
             // Sets the paint code for an extra tooth, with code X of zero.
             _codeX = 0;
-            _oCode = (byte)PaintStyle.oKodeOvertallig;
+            _oCode = PaintStyle.oKodeOvertallig;
             _isConverted = false;
         }
 
@@ -329,20 +329,20 @@ namespace OPUS.UI.Components
                 _gp.Dispose();
                 _gp = null;
                 _gp = new GraphicsPath();
-                Point p = GraphicsHelper.GetRectangleForAgnesia(_toothNumber).Location;
+                Point pt = GraphicsHelper.GetRectangleForAgnesia(_toothNumber).Location;
 
-                p.X = p.X + x;
+                pt.X = pt.X + x;
                 // Clamps negative X to 0 so the box stays on the canvas. Example: rectangle X 5
                 // with offset -27 gives -22, which is clamped to 0.
-                if (p.X < 0)
-                    p.X = 0;
+                if (pt.X < 0)
+                    pt.X = 0;
 
-                p.Y = p.Y + y;
+                pt.Y = pt.Y + y;
                 Size s = GraphicsHelper.GetRectangleForAgnesia(_toothNumber).Size;
                 // The rectangle's size is replaced with a fixed 13x13 box.
                 s.Width = 13;
                 s.Height = 13;
-                Rectangle rCrown = new Rectangle(p, s);
+                Rectangle rCrown = new Rectangle(pt, s);
                 _gp.AddRectangle(rCrown);
 
                 if (GraphicsHelper.DoMirror(_toothNumber))

@@ -25,7 +25,7 @@ namespace OPUS.UI.Components
         {
             // _codeX is taken from the CodeX property during construction.
             _codeX = CodeX;
-            _oCode = (byte)PaintStyle.oKodePermanentTann;
+            _oCode = PaintStyle.oKodePermanentTann;
             _isInserted = false;
         }
 

@@ -28,7 +28,7 @@ namespace OPUS.UI.Components
             base()
         {
             _codeX = 0;
-            _oCode = (byte)PaintStyle.oKodeRetinert;
+            _oCode = PaintStyle.oKodeRetinert;
             points = new PointF[1];
             _isInserted = false;
         }

@@ -23,7 +23,7 @@ namespace OPUS.UI.Components
             : base()
         {
             _codeX = 0;
-            _oCode = (byte)PaintStyle.oKodeKirurgiD;
+            _oCode = PaintStyle.oKodeKirurgiD;
             _isConverted = false;
         }
 

@@ -22,7 +22,7 @@ namespace OPUS.UI.Components
             : base()
         {
             _codeX = 0;
-            _oCode = (byte)PaintStyle.oKodeKirurgi;
+            _oCode = PaintStyle.oKodeKirurgi;
             _isConverted = false;
         }
 

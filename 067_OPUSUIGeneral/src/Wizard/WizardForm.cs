@@ -328,10 +328,10 @@ namespace OPUS.UI.General.Wizard
             // 
             this.btnBack.BackColor = System.Drawing.Color.Transparent;
             this.btnBack.DockingControl = null;
-            i.SetEntity(this.btnBack, OPUS.Main.Entity.None);
+            this.permissionProvider.SetEntity(this.btnBack, OPUS.Main.Entity.None);
             this.btnBack.Location = new System.Drawing.Point(244, 327);
             this.btnBack.Name = "btnBack";
-            i.SetPermission(this.btnBack, OPUS.Main.Permission.None);
+            this.permissionProvider.SetPermission(this.btnBack, OPUS.Main.Permission.None);
             this.btnBack.Size = new System.Drawing.Size(80, 23);
             this.btnBack.TabIndex = 8;
             this.btnBack.Text = "< &Back";
@@ -342,10 +342,10 @@ namespace OPUS.UI.General.Wizard
             // 
             this.btnNext.BackColor = System.Drawing.Color.Transparent;
             this.btnNext.DockingControl = null;
-            i.SetEntity(this.btnNext, OPUS.Main.Entity.None);
+            this.permissionProvider.SetEntity(this.btnNext, OPUS.Main.Entity.None);
             this.btnNext.Location = new System.Drawing.Point(328, 327);
             this.btnNext.Name = "btnNext";
-            i.SetPermission(this.btnNext, OPUS.Main.Permission.None);
+            this.permissionProvider.SetPermission(this.btnNext, OPUS.Main.Permission.None);
             this.btnNext.Size = new System.Drawing.Size(80, 23);
             this.btnNext.TabIndex = 9;
             this.btnNext.Text = "&Next >";
@@ -357,10 +357,10 @@ namespace OPUS.UI.General.Wizard
             this.btnCancel.BackColor = System.Drawing.Color.Transparent;
             this.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel;
             this.btnCancel.DockingControl = null;
-            i.SetEntity(this.btnCancel, OPUS.Main.Entity.None);
+            this.permissionProvider.SetEntity(this.btnCancel, OPUS.Main.Entity.None);
             this.btnCancel.Location = new System.Drawing.Point(412, 327);
             this.btnCancel.Name = "btnCancel";
-            i.SetPermission(this.btnCancel, OPUS.Main.Permission.None);
+            this.permissionProvider.SetPermission(this.btnCancel, OPUS.Main.Permission.None);
             this.btnCancel.Size = new System.Drawing.Size(80, 23);
             this.btnCancel.TabIndex = 11;
             this.btnCancel.Text = "Cancel";
@@ -371,10 +371,10 @@ namespace OPUS.UI.General.Wizard
             // 
             this.m_finishButton.BackColor = System.Drawing.Color.Transparent;
             this.m_finishButton.DockingControl = null;
-            i.SetEntity(this.m_finishButton, OPUS.Main.Entity.None);
+            this.permissionProvider.SetEntity(this.m_finishButton, OPUS.Main.Entity.None);
             this.m_finishButton.Location = new System.Drawing.Point(160, 327);
             this.m_finishButton.Name = "m_finishButton";
-            i.SetPermission(this.m_finishButton, OPUS.Main.Permission.None);
+            this.permissionProvider.SetPermission(this.m_finishButton, OPUS.Main.Permission.None);
             this.m_finishButton.Size = new System.Drawing.Size(80, 23);
             this.m_finishButton.TabIndex = 10;
             this.m_finishButton.Text = "&Finish";
