@@ -35,7 +35,7 @@ namespace OPUS.PayTerminals
 
         public WorldlineDeviceInfoResponse GetSalesLocations(string ip)
         {            
-            HttpResponseMessage message = System.Threading.Tasks.TaskEx.Run(async () =>
+            HttpResponseMessage message = System.Threading.Tasks.Task.Run(async () =>
             {
                 return await this.DeviceInformationAsync(ip);
             }).Result;

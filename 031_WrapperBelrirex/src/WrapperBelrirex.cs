@@ -128,10 +128,10 @@ namespace WrapperBelrirex
                 string errorMsg = "Failed to initialize Belrirex.Connect2T." + Environment.NewLine + "Terminal is connected at " + tmp + Environment.NewLine + ex.Message;
                 LogToFile(errorMsg);
                 DisplayError(errorMsg);
-                return opusPayTerminalResult.Error;
+                return opusPayTerminalResult.Failure;
             }
 
-            return opusPayTerminalResult.OK;
+            return opusPayTerminalResult.Success;
         }
         #region IPayTerminal Members
 
@@ -286,19 +286,19 @@ namespace WrapperBelrirex
 
         public opusPayTerminalResult Open()
         {
-            State = PayTerminalState.Open;
-            return opusPayTerminalResult.OK;
+            State = PayTerminalState.Opened;
+            return opusPayTerminalResult.Success;
         }
 
         public opusPayTerminalResult Status()
         {
             if (_terminal != null)
             {
-                return opusPayTerminalResult.OK;
+                return opusPayTerminalResult.Success;
             }
             else
             {
-                return opusPayTerminalResult.Error;
+                return opusPayTerminalResult.Failure;
             }
         }
 
@@ -316,8 +316,8 @@ namespace WrapperBelrirex
         public opusPayTerminalResult Purchase(PayTerminalPurchaseRequest request)
         {
             double dAmount = request.Amount;
-            opusPayTerminalResult result = opusPayTerminalResult.Error;
-            if (OpenTerminal() == opusPayTerminalResult.OK)
+            opusPayTerminalResult result = opusPayTerminalResult.Failure;
+            if (OpenTerminal() == opusPayTerminalResult.Success)
             {
                 CheckCulture();
                 ClearPropertyValues();
@@ -330,7 +330,7 @@ namespace WrapperBelrirex
                 saleReq.EnableDialog = '1';
                 saleReq.EnableExternalNetworking = true;
                 saleReq.SendReceipt = true;
-                if (Mode == TIDMode.MultiTID)
+                if (Mode == TIDMode.Multi)
                 {
                     saleReq.SalesLocationID = MerchantNo;
                 }
@@ -345,7 +345,7 @@ namespace WrapperBelrirex
                 if (Approved())
                 {
                     _transactionApproved = true;
-                    result = opusPayTerminalResult.OK;
+                    result = opusPayTerminalResult.Success;
                 }
             }
             // The terminal is always closed, including when opening it failed, which also disposes
@@ -356,8 +356,8 @@ namespace WrapperBelrirex
 
         public opusPayTerminalResult Reversal(double dAmount)
         {
-            opusPayTerminalResult result = opusPayTerminalResult.Error;
-            if (OpenTerminal() == opusPayTerminalResult.OK)
+            opusPayTerminalResult result = opusPayTerminalResult.Failure;
+            if (OpenTerminal() == opusPayTerminalResult.Success)
             {
                 CheckCulture();
                 ClearPropertyValues();
@@ -370,7 +370,7 @@ namespace WrapperBelrirex
                 reversalReq.EnableDialog = '1';
                 reversalReq.EnableExternalNetworking = true;
                 reversalReq.SendReceipt = true;
-                if (Mode == TIDMode.MultiTID)
+                if (Mode == TIDMode.Multi)
                 {
                     reversalReq.SalesLocationID = MerchantNo;
                 }
@@ -381,7 +381,7 @@ namespace WrapperBelrirex
                 if (Approved())
                 {
                     _transactionApproved = true;
-                    result = opusPayTerminalResult.OK;
+                    result = opusPayTerminalResult.Success;
                 }
             }
             CloseTerminal();
@@ -390,8 +390,8 @@ namespace WrapperBelrirex
 
         public opusPayTerminalResult ReturnOfGoods(PayTerminalRefundRequest request)
         {
-            opusPayTerminalResult result = opusPayTerminalResult.Error;
-            if (OpenTerminal() == opusPayTerminalResult.OK)
+            opusPayTerminalResult result = opusPayTerminalResult.Failure;
+            if (OpenTerminal() == opusPayTerminalResult.Success)
             {
                 CheckCulture();
                 ClearPropertyValues();
@@ -408,7 +408,7 @@ namespace WrapperBelrirex
                 refundRequest.EnableDialog = '1';
                 refundRequest.EnableExternalNetworking = true;
                 refundRequest.SendReceipt = true;
-                if (Mode == TIDMode.MultiTID)
+                if (Mode == TIDMode.Multi)
                 {
                     refundRequest.SalesLocationID = MerchantNo;
                 }
@@ -420,7 +420,7 @@ namespace WrapperBelrirex
                 if (Approved())
                 {
                     _transactionApproved = true;
-                    result = opusPayTerminalResult.OK;
+                    result = opusPayTerminalResult.Success;
                 }
             }
             CloseTerminal();
@@ -440,7 +440,7 @@ namespace WrapperBelrirex
                 _progressWindow = null;
             }
             LogToFile("*** Terminal close ***");
-            return opusPayTerminalResult.OK;
+            return opusPayTerminalResult.Success;
         }
 
         /// <summary>

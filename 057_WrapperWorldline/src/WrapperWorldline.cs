@@ -54,9 +54,9 @@ namespace WrapperWorldline
       }
       catch (Exception)
       {
-        return opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+        return opusPayTerminalResult.Failure;
       }
-      return opusPayTerminalResult.OPUS_PAYTERMINAL_SUCCES;
+      return opusPayTerminalResult.Success;
     }
 
     public opusPayTerminalResult CheckPayTerminal()
@@ -66,15 +66,15 @@ namespace WrapperWorldline
 
     public opusPayTerminalResult Open()
     {
-      State = OPUS.BusinessLogic.Entities.PayTerminalBase.PayTerminalState.opusPayTerminalStateOpened;
-      return opusPayTerminalResult.OPUS_PAYTERMINAL_SUCCES;
+      State = OPUS.BusinessLogic.Entities.PayTerminalBase.PayTerminalState.Opened;
+      return opusPayTerminalResult.Success;
     }
 
     public opusPayTerminalResult Purchase(OPUS.BusinessLogic.Entities.PayTerminalPurchaseRequest request)
     {
-      if (OpenTerminal() == opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR)
+      if (OpenTerminal() == opusPayTerminalResult.Failure)
       {
-        return opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+        return opusPayTerminalResult.Failure;
       }
 
       _actorId = request.ActorId;
@@ -90,28 +90,28 @@ namespace WrapperWorldline
 
       if (_warningHandleLatestTrancastion)
       {
-        return opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+        return opusPayTerminalResult.Failure;
       }
 
       if (_terminalResponse == null)
       {
-        return opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+        return opusPayTerminalResult.Failure;
       }
 
       var response = JsonConvert.DeserializeObject<WorldlineResponse>(_terminalResponse.Content.ReadAsStringAsync().Result);
 
       var resultCode = -1;
-      var returnValue = opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+      var returnValue = opusPayTerminalResult.Failure;
       if (response.TransactionStatus == WorldlineTransactionStatus.Approved)
       {
-        resultCode = (int)opusPayTerminalResult.OPUS_PAYTERMINAL_SUCCES;
-        returnValue = opusPayTerminalResult.OPUS_PAYTERMINAL_SUCCES;
+        resultCode = (int)opusPayTerminalResult.Success;
+        returnValue = opusPayTerminalResult.Success;
         _transactionApproved = true;
       }
       else if (response.TransactionStatus == WorldlineTransactionStatus.Declined)
       {
-        resultCode = (int)opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
-        returnValue = opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+        resultCode = (int)opusPayTerminalResult.Failure;
+        returnValue = opusPayTerminalResult.Failure;
       }
 
       if (response.TransactionStatus != null)
@@ -128,7 +128,7 @@ namespace WrapperWorldline
       {
         _warningHandleLatestTrancastion = false;
         DisplayText(Properties.Resources.WrapperWorldline_WaitingForTerminal);
-        var response = TaskEx.Run(async () => await GetLatestPaymentTransactionAsync()).Result;
+        var response = Task.Run(async () => await GetLatestPaymentTransactionAsync()).Result;
 
         if (HandleLatestTransaction(response) && _actorId == LatestTransaction.PaymentActorId)
         {
@@ -141,7 +141,7 @@ namespace WrapperWorldline
           return;
         }
 
-        var result = TaskEx.Run(async () => await PurchaseAsync()).Result;
+        var result = Task.Run(async () => await PurchaseAsync()).Result;
         _terminalResponse = result;
         DisplayResponse(result);
       }
@@ -157,7 +157,7 @@ namespace WrapperWorldline
       try
       {
         DisplayText(Properties.Resources.WrapperWorldline_WaitingForTerminal);
-        var result = TaskEx.Run(async () => await ReturnOfGoodsAsync()).Result;
+        var result = Task.Run(async () => await ReturnOfGoodsAsync()).Result;
         _terminalResponse = result;
         DisplayResponse(result);
       }
@@ -270,14 +270,14 @@ namespace WrapperWorldline
 
     public opusPayTerminalResult Reversal(double dAmount)
     {
-      return opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+      return opusPayTerminalResult.Failure;
     }
 
     public opusPayTerminalResult ReturnOfGoods(OPUS.BusinessLogic.Entities.PayTerminalRefundRequest request)
     {
-      if (OpenTerminal() == opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR)
+      if (OpenTerminal() == opusPayTerminalResult.Failure)
       {
-        return opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+        return opusPayTerminalResult.Failure;
       }
 
       _amount = request.Amount;
@@ -292,23 +292,23 @@ namespace WrapperWorldline
 
       if (_terminalResponse == null)
       {
-        return opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+        return opusPayTerminalResult.Failure;
       }
 
       var response = JsonConvert.DeserializeObject<WorldlineResponse>(_terminalResponse.Content.ReadAsStringAsync().Result);
 
       var resultCode = -1;
-      var returnValue = opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
+      var returnValue = opusPayTerminalResult.Failure;
       if (response.TransactionStatus == WorldlineTransactionStatus.Approved)
       {
-        resultCode = (int)opusPayTerminalResult.OPUS_PAYTERMINAL_SUCCES;
-        returnValue = opusPayTerminalResult.OPUS_PAYTERMINAL_SUCCES;
+        resultCode = (int)opusPayTerminalResult.Success;
+        returnValue = opusPayTerminalResult.Success;
         _transactionApproved = true;
       }
       else if (response.TransactionStatus == WorldlineTransactionStatus.Declined)
       {
-        resultCode = (int)opusPayTerminalResult.OPUS_PAYTERMINAL_ERROR;
-        returnValue = opusPayTerminalResult.OPUS_PAYTERMINAL_SUCCES;
+        resultCode = (int)opusPayTerminalResult.Failure;
+        returnValue = opusPayTerminalResult.Success;
       }
 
       if (response.TransactionStatus != null)
@@ -446,7 +446,12 @@ namespace WrapperWorldline
 
     public opusPayTerminalResult Close()
     {
-      return opusPayTerminalResult.OPUS_PAYTERMINAL_SUCCES;
+      return opusPayTerminalResult.Success;
+    }
+
+    public opusPayTerminalResult ResetState()
+    {
+      return opusPayTerminalResult.Failure;
     }
 
     public bool TransactionApproved()

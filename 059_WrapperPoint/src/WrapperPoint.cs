@@ -218,18 +218,23 @@ namespace WrapperPoint
             EnableCompletion(true, false);
         }
 
+        public opusPayTerminalResult CheckPayTerminal()
+        {
+            return Open();
+        }
+
         public opusPayTerminalResult Open()
         {
             try
             {
                 if (OpenSerialPort() == 1)
                 {
-                    base.Status = opusPayTerminalResult.opusTerminalOK;
-                    base.State = PayTerminalState.stOpen;
+                    base.Status = opusPayTerminalResult.Success;
+                    base.State = PayTerminalState.Opened;
                 }
                 else
                 {
-                    base.Status = opusPayTerminalResult.opusTerminalFailure;
+                    base.Status = opusPayTerminalResult.Failure;
                 }
             }
             catch (COMException ex)
@@ -341,7 +346,7 @@ namespace WrapperPoint
 
             try
             {
-                base.Status = opusPayTerminalResult.opusTerminalOK;
+                base.Status = opusPayTerminalResult.Success;
                 
                 // Initiate the purchase
                 SendData(Helpers.Converters.ConvertHexStringToByteArray(transactionRequest.ToString()));
@@ -351,7 +356,7 @@ namespace WrapperPoint
             }
             catch
             {
-                base.Status = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.opusTerminalFailure;
+                base.Status = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.Failure;
             }
 
             return base.Status;
@@ -391,11 +396,11 @@ namespace WrapperPoint
             {
                 SendData(Helpers.Converters.ConvertHexStringToByteArray(transactionRequest.ToString()));
                 
-                base.Status = opusPayTerminalResult.opusTerminalOK;
+                base.Status = opusPayTerminalResult.Success;
             }
             catch
             {
-                base.Status = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.opusTerminalFailure;
+                base.Status = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.Failure;
             }
 
             return base.Status;
@@ -432,11 +437,11 @@ namespace WrapperPoint
             try
             {
                 SendData(Helpers.Converters.ConvertHexStringToByteArray(transactionRequest.ToString()));
-                base.Status = opusPayTerminalResult.opusTerminalOK;
+                base.Status = opusPayTerminalResult.Success;
             }
             catch
             {
-                base.Status = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.opusTerminalFailure;
+                base.Status = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.Failure;
             }
 
             return base.Status;
@@ -452,8 +457,8 @@ namespace WrapperPoint
             if (serialPort.IsOpen) serialPort.Close();
             readThread.Abort();
 
-            base.Status = opusPayTerminalResult.opusTerminalOK;
-            base.State = PayTerminalState.stClosed;
+            base.Status = opusPayTerminalResult.Success;
+            base.State = PayTerminalState.Closed;
 
             return base.Status;
         }

@@ -43,7 +43,7 @@ namespace WrapperVerifone
             return new TerminalConfig()
             {
                 TerminalIP = TerminalIP,
-                MultiMode = Mode == TIDMode.MultiMode,
+                MultiMode = Mode == TIDMode.Multi,
             };
         }
 
@@ -91,6 +91,8 @@ namespace WrapperVerifone
                     CloseTerminal();
 
                     _terminal = new PAYPOINTAPILib.paypoint();
+                    _terminal.OnStatus += PointIntegrationModule_OnStatus;
+                    _terminal.OnReturn += PointIntegrationModule_OnReturn;
 
                     if (newTerminalConfig.MultiMode)
                     {
@@ -106,7 +108,7 @@ namespace WrapperVerifone
                     if (rc != 0)
                     {
                         ResultText($"paypoint.dll open failed. Error: {rc}{Environment.NewLine}");
-                        return opusPayTerminalResult.Failed;
+                        return opusPayTerminalResult.Failure;
                     }
                     else
                     {
@@ -117,7 +119,7 @@ namespace WrapperVerifone
                 catch (Exception e)
                 {
                     ResultText($"Failed to initialize PIM:{Environment.NewLine}{e.Message}");
-                    return opusPayTerminalResult.Failed;
+                    return opusPayTerminalResult.Failure;
                 }
             }
 
@@ -125,7 +127,7 @@ namespace WrapperVerifone
             // was already open.
             _progressWindow.FormClosing += ProgressWindow_FormClosing;
             _progressWindow.CancelRequested += ProgressWindow_CancelRequested;
-            return opusPayTerminalResult.OK;
+            return opusPayTerminalResult.Success;
         }
 
         private void CloseTerminal()
@@ -148,11 +150,11 @@ namespace WrapperVerifone
         {
             if (_terminal.startTestCom() == 0)
             {
-                return opusPayTerminalResult.OK;
+                return opusPayTerminalResult.Success;
             }
             else
             {
-                return opusPayTerminalResult.Failed;
+                return opusPayTerminalResult.Failure;
             }
         }
 
@@ -160,12 +162,12 @@ namespace WrapperVerifone
         {
             try
             {
-                State = PayTerminalState.Ready;
-                return opusPayTerminalResult.OK;
+                State = PayTerminalState.Opened;
+                return opusPayTerminalResult.Success;
             }
             catch
             {
-                return opusPayTerminalResult.Failed;
+                return opusPayTerminalResult.Failure;
             }
         }
 
@@ -173,11 +175,11 @@ namespace WrapperVerifone
         {
             if (_terminal != null)
             {
-                return opusPayTerminalResult.OK;
+                return opusPayTerminalResult.Success;
             }
             else
             {
-                return opusPayTerminalResult.Failed;
+                return opusPayTerminalResult.Failure;
             }
         }
 
@@ -194,8 +196,8 @@ namespace WrapperVerifone
         {
             double dAmount = request.Amount;
 
-            var returnValue = opusPayTerminalResult.Failed;
-            if (OpenTerminal().Equals(opusPayTerminalResult.OK))
+            var returnValue = opusPayTerminalResult.Failure;
+            if (OpenTerminal().Equals(opusPayTerminalResult.Success))
             {
                 CheckCulture();
 
@@ -234,7 +236,7 @@ namespace WrapperVerifone
                         if (this.Approved())
                         {
                             _transactionApproved = true;
-                            returnValue = opusPayTerminalResult.OK;
+                            returnValue = opusPayTerminalResult.Success;
                         }
 
                     }
@@ -251,9 +253,9 @@ namespace WrapperVerifone
 
         public opusPayTerminalResult Reversal(double dAmount)
         {
-            var returnValue = opusPayTerminalResult.Failed;
+            var returnValue = opusPayTerminalResult.Failure;
 
-            if (OpenTerminal().Equals(opusPayTerminalResult.OK))
+            if (OpenTerminal().Equals(opusPayTerminalResult.Success))
             {
                 CheckCulture();
 
@@ -283,7 +285,7 @@ namespace WrapperVerifone
                     if ((nRet == 0) && this.Approved())
                     {
                         _transactionApproved = true;
-                        returnValue = opusPayTerminalResult.OK;
+                        returnValue = opusPayTerminalResult.Success;
                     }
                     else
                     {
@@ -297,9 +299,9 @@ namespace WrapperVerifone
 
         public opusPayTerminalResult ReturnOfGoods(PayTerminalRefundRequest request)
         {
-            var returnValue = opusPayTerminalResult.Failed;
+            var returnValue = opusPayTerminalResult.Failure;
 
-            if (OpenTerminal().Equals(opusPayTerminalResult.OK))
+            if (OpenTerminal().Equals(opusPayTerminalResult.Success))
             {
                 CheckCulture();
                 ClearPropertyValues();
@@ -330,7 +332,7 @@ namespace WrapperVerifone
                         if (this.Approved())
                         {
                             _transactionApproved = true;
-                            returnValue = opusPayTerminalResult.OK;
+                            returnValue = opusPayTerminalResult.Success;
                         }
                     }
                     else
@@ -344,7 +346,12 @@ namespace WrapperVerifone
 
         public opusPayTerminalResult Close()
         {
-            return opusPayTerminalResult.OK;
+            return opusPayTerminalResult.Success;
+        }
+
+        public opusPayTerminalResult ResetState()
+        {
+            return opusPayTerminalResult.Failure;
         }
         #endregion
 
@@ -662,7 +669,7 @@ namespace WrapperVerifone
         {
             // In multi mode the merchant number is sent before each transaction so the terminal
             // uses the configured merchant.
-            if (Mode == TIDMode.MultiMode)
+            if (Mode == TIDMode.Multi)
             {
                 _terminal.setMultiBaxNumber(MerchantNo);
             }

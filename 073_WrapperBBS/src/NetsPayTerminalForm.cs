@@ -59,7 +59,7 @@ namespace WrapperBBS
             _wrapper = wrapper;
             _payTerminalOperation = payTerminalOperation;
             // Stays rejected unless an approved transfer response sets it to OK.
-            PaymentResult = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.OPUS_PAY_TERMINAL_REJECTED;
+            PaymentResult = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.Failure;
             InitiateControls(Resources.ResText_BBS_Terminal);
         }
 
@@ -275,11 +275,11 @@ namespace WrapperBBS
                 case 0:
                     _transactionApproved = true;
                     _wrapper.Result.RejectedTransaction = (int)OPUS.BusinessLogic.Entities.PayTerminalBase.RejectedTransactionEnum.Godkjent;
-                    PaymentResult = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.OPUS_PAY_TERMINAL_OK;
+                    PaymentResult = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.Success;
                     break;
                 case 2:
                     _transactionApproved = false;
-                    PaymentResult = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.OPUS_PAY_TERMINAL_REJECTED;
+                    PaymentResult = OPUS.BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.Failure;
                     _wrapper.Result.RejectedTransaction = (int)OPUS.BusinessLogic.Entities.PayTerminalBase.RejectedTransactionEnum.PaymentFailed;
                     break;
             }
@@ -415,7 +415,7 @@ namespace WrapperBBS
             // Any mode other than Mode1 sends "0000". A MerchantNo longer than four characters is
             // passed through whole.
             var rval = "0000";
-            if (_wrapper.Mode == OPUS.BusinessLogic.Entities.PayTerminalBase.TIDMode.Mode1)
+            if (_wrapper.Mode == OPUS.BusinessLogic.Entities.PayTerminalBase.TIDMode.Multi)
             {
                 rval = _wrapper.MerchantNo.PadLeft(4, '0');
             }

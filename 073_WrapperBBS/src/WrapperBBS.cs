@@ -60,12 +60,12 @@ namespace WrapperBBS
                 if (_terminal.Open() == 1)
                 {
                     _terminal.Close();
-                    Status = opusPayTerminalResult.Ok;
+                    Status = opusPayTerminalResult.Success;
                     return Status;
                 }
                 else
                 {
-                    Status = opusPayTerminalResult.Error;
+                    Status = opusPayTerminalResult.Failure;
                 }
             }
             catch (COMException e)
@@ -83,7 +83,7 @@ namespace WrapperBBS
             // Only sets the state; no port is opened here, since purchase and refund open their
             // own controls.
             State = PayTerminalState.Opened;
-            return opusPayTerminalResult.Ok;
+            return opusPayTerminalResult.Success;
         }
 
 /// <summary>
@@ -137,14 +137,14 @@ namespace WrapperBBS
                 var args = new TransferAmountArgs { Type1 = ReversalTypeCode, Amount1 = reversalAmount };
                 if (_terminal.TransferAmount(args) == 1)
                 {
-                    Status = opusPayTerminalResult.Ok;
+                    Status = opusPayTerminalResult.Success;
                     //The BBS reversal is always approved if it is reached to the terminal.
                     TransactionResultCode = ReversalApprovedCode;
                     Result.ReversedTransaction = 1;
                 }
                 else
                 {
-                    Status = opusPayTerminalResult.Error;
+                    Status = opusPayTerminalResult.Failure;
                 }
 
                 // The progress window opens whether or not the transfer succeeded.
@@ -207,18 +207,18 @@ namespace WrapperBBS
                 // With no control there is nothing to close, so the terminal counts as closed.
                 if (_terminal == null)
                 {
-                    Status = opusPayTerminalResult.Ok;
+                    Status = opusPayTerminalResult.Success;
                     State = PayTerminalState.Closed;
-                    return opusPayTerminalResult.Ok;
+                    return opusPayTerminalResult.Success;
                 }
                 else if (_terminal.Close() == 1)
                 {
-                    Status = opusPayTerminalResult.Ok;
+                    Status = opusPayTerminalResult.Success;
                     State = PayTerminalState.Closed;
                 }
                 else
                 {
-                    Status = opusPayTerminalResult.Error;
+                    Status = opusPayTerminalResult.Failure;
                 }
             }
             catch (COMException e)
@@ -270,7 +270,7 @@ namespace WrapperBBS
             LastErrorCode = args.ErrorCode;
             LastErrorText = args.ErrorString;
             LastErrorDescription = args.ErrorString;
-            Status = opusPayTerminalResult.Error;
+            Status = opusPayTerminalResult.Failure;
 
         }
 

@@ -111,7 +111,7 @@ namespace QuaroLin
 
     internal class PaymentResultDelegateObject : BaseDelegateObject
     {
-        public QuaroLin.NexoTypes.NexoResponseResult Result { get; set; }
+        public QuaroLin.NexoResponseResult Result { get; set; }
         public JObject ReceiptData { get; set; }
         public JObject SettlementData { get; set; }
         internal PaymentResultEventHandler del { get; set; }

@@ -21,7 +21,7 @@ using QuaroLin.Nexo;
 using QuaroLin.NexoTypes;
 namespace QuaroLin
 {
-    public partial class PAXTrmImp: ILorbeVelTrmIf, ILorbeVelTrmEvents, ITerminalObject
+    public partial class PAXTrmImp: ILorbeVelTrmIf_1, ILorbeVelTrmEvents_1, ITerminalObject
     {
         /// <summary>Whether LoggerSetup has been called at least once.</summary>
         internal static bool LoggerSetupDone = false;
@@ -97,7 +97,7 @@ namespace QuaroLin
         }
 
         /// <summary>Creates a terminal object from the interface configuration.</summary>
-        public static ILorbeVelTrmIf Create(LorbevelIfConfig cfg, ILorbevelTrmCallbackInterface callbackInterface)
+        public static ILorbeVelTrmIf_1 Create(LorbevelIfConfig cfg, ILorbevelTrmCallbackInterface callbackInterface)
         {
             // UICulture must be a specific culture such as "sv-SE", because RegionInfo throws on a
             // neutral culture and Create would then fail before the logger is set up.

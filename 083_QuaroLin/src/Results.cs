@@ -1,6 +1,5 @@
 using Newtonsoft.Json.Linq;
 using QuaroLin.Formatters;
-using QuaroLin.Nexo.TypeEnum;
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;

@@ -1,4 +1,3 @@
-using QuaroLin.XMLEntities;
 using System;
 using System.Text;
 using System.Threading;

@@ -1,6 +1,5 @@
 using NLog;
 using Newtonsoft.Json.Linq;
-using LORBEVEL.Payment;
 using LORBEVEL.Tools;
 using QuaroLin.Nexo;
 using System;
@@ -213,7 +212,7 @@ namespace QuaroLin.Handlers
                     // never assigned, this task never completes. A value left from an earlier run
                     // ends the wait at once.
                     do
-                    { await LORBEVEL.Tools.FW4.Delay(50); }
+                    { await FW4.Delay(50); }
                     while (SettlementData == null);
                     postResult.SettlementData = SettlementData;                    
                 }
