@@ -67,7 +67,23 @@ namespace OPUS.Main
         /// <summary>
         /// General 0x7FFF sets the low fifteen bits, so it includes every edition defined here.
         /// </summary>
-        General = 0x7FFF
+        General = 0x7FFF,
+        // Edition names that 009 OpusApp uses (UsesInsuranceSystem, defaults, IniAppSettings): the country ones
+        // stand for the editions above, the others are editions of their own.
+        BasicBuild = Default,
+        ALL = General,
+        SE = Sweden,
+        DK = Denmark,
+        FK = 0x0080,
+        FT = 0x0100,
+        Basic6 = 0x0200,
+        BE = 0x0400,
+        ES = 0x0800,
+        HK = 0x1000,
+        /// <summary>
+        /// Added to the build of internal installations, outside General.
+        /// </summary>
+        BrightPensionBuild = 0x8000
     }
 
     /// <summary>
@@ -84,7 +100,8 @@ namespace OPUS.Main
         Denmark = 0x0010,
         Finland = 0x0020,
         Iceland = 0x0040,
-        General = 0x7FFF
+        General = 0x7FFF,
+        SE = Sweden
     }
 
     [Serializable]
@@ -134,7 +151,9 @@ namespace OPUS.Main
     {
         None = 0,
         OpusMembershipProvider = 1,
-        DomainMembershipProvider = 2
+        DomainMembershipProvider = 2,
+        OpusProvider = OpusMembershipProvider,
+        AdProvider = DomainMembershipProvider
     }
 
     [Serializable]
@@ -164,7 +183,11 @@ namespace OPUS.Main
         None = 0,
         Dental = 1,
         DentalOrtho = 2,
-        Scheduler = 4
+        Scheduler = 4,
+        FKSystem = 8,
+        StarterSystem = 16,
+        TSSystem = 32,
+        ASystem = 64
     }
 
     public enum OpusWindowType

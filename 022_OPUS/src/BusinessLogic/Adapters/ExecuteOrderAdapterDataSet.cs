@@ -13,6 +13,12 @@ namespace OPUS.BusinessLogic.Adapters
             DA.EF.ExecuteOrderModel.ExecuteOrder ret = new DA.EF.ExecuteOrderModel.ExecuteOrder();
             return ret;
         }
+
+        // Gap: the way back, as empty as ToData.
+        internal override BusinessLogic.Entities.ExecuteOrder ToBusiness(DA.EF.ExecuteOrderModel.ExecuteOrder data)
+        {
+            return new BusinessLogic.Entities.ExecuteOrder();
+        }
     }
 
     /// <summary>
@@ -30,6 +36,17 @@ namespace OPUS.BusinessLogic.Adapters
             ret.Text = data.Tekst;
             ret.Fee = data.Hon;
             
+            return ret;
+        }
+
+        // Gap: the way back, the same fields as ToBusiness.
+        internal override DA.EF.ExecuteOrderModel.Journal ToData(BusinessLogic.Entities.JournalRecord business)
+        {
+            DA.EF.ExecuteOrderModel.Journal ret = new DA.EF.ExecuteOrderModel.Journal();
+            ret.ID = business.ID;
+            ret.Surface = business.Surface;
+            ret.Tekst = business.Text;
+            ret.Hon = business.Fee;
             return ret;
         }
     }

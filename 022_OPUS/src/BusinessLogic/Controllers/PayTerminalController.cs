@@ -358,19 +358,19 @@ namespace OPUS.BusinessLogic.Controllers
         {
             switch (terminalType)
             {
-                case (int)PayTerminalTypes.Bbs:
+                case (int)PayTerminalTypes.ptBBS:
                     return "WrapperBBS";
                 
-                case (int)PayTerminalTypes.PointShop:
+                case (int)PayTerminalTypes.ptPoint:
                     return "WrapperPoint";
                 
-                case (int)PayTerminalTypes.Verifone:
+                case (int)PayTerminalTypes.ptVerifone:
                     return "WrapperVerifone";
-                case (int)PayTerminalTypes.Belrirex:
+                case (int)PayTerminalTypes.ptBelrirex:
                     return "WrapperBelrirex";
-                case (int)PayTerminalTypes.Worldline:
+                case (int)PayTerminalTypes.ptWorldline:
                     return "WrapperWorldline";
-                case (int)PayTerminalTypes.SwedbankPay:
+                case (int)PayTerminalTypes.ptSwedbankPay:
                     return "WrapperSwedbankPay";
                 default:
                     return "";

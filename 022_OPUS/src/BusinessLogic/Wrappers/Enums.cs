@@ -22,7 +22,8 @@ namespace OPUS.BusinessLogic.Wrappers
     public enum DataFormat
     {
         Xml = 1,
-        Navet = 0
+        Navet = 0,
+        String = Navet
     }
 
     public enum Mode

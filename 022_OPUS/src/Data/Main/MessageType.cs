@@ -3,5 +3,11 @@ namespace OPUS.Data.Main
 {
     public enum MessageType
     {
+        SENDMESSAGE = 1,
+        LOGOFF = 2,
+        LOGON = 3,
+        ACTIVITY = 4,
+        INFO = 5,
+        CLIENTEND = 6
     }
 }

@@ -7,6 +7,8 @@ namespace OPUS.Data.Main
     public enum OfficeDataSelection
     {
         None = 0,
-        Employee = 1
+        Employee = 1,
+        AllData = 2,
+        AllOfficesForLoggedInUser = 4
     }
 }

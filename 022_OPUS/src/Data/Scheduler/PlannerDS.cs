@@ -31,11 +31,27 @@ namespace OPUS.Data.Scheduler
             {
                 TableName = "Planner";
                 Columns.Add("PlannerID", typeof(int));
-                Columns.Add("Name", typeof(string));
-                Columns.Add("TimePeriod", typeof(int));
-                Columns.Add("RowHeight", typeof(int));
+                Columns.Add("TS_Planner", typeof(byte[]));
+                Columns.Add("Business_ID", typeof(int));
+                Columns.Add("Office_ID", typeof(int));
+                Columns.Add("User_ID", typeof(int));
+                Columns.Add("PlannerName", typeof(string));
+                Columns.Add("TimePeriod", typeof(byte));
+                Columns.Add("RowHeight", typeof(byte));
                 Columns.Add("StartTime", typeof(DateTime));
                 Columns.Add("EndTime", typeof(DateTime));
+                Columns.Add("ShowEmpHours", typeof(bool));
+                Columns.Add("ShowWhenEmpWorks", typeof(bool));
+                Columns.Add("ShowEmployeeResource", typeof(bool));
+                Columns.Add("ShowWeekDay", typeof(short));
+                Columns.Add("Colour", typeof(int));
+                Columns.Add("BGColour", typeof(int));
+                Columns.Add("Private", typeof(bool));
+                Columns.Add("PrideBar", typeof(bool));
+                Columns.Add("FontName", typeof(string));
+                Columns.Add("FontSize", typeof(short));
+                Columns.Add("FontBold", typeof(bool));
+                Columns.Add("FontItalic", typeof(bool));
             }
 
             public PlannerRow this[int index]
@@ -91,21 +107,45 @@ namespace OPUS.Data.Scheduler
                 set { this["PlannerID"] = value; }
             }
 
-            public string Name
+            public byte[] TS_Planner
             {
-                get { return (string)this["Name"]; }
-                set { this["Name"] = value; }
+                get { return (byte[])this["TS_Planner"]; }
+                set { this["TS_Planner"] = value; }
             }
 
-            public int TimePeriod
+            public int Business_ID
             {
-                get { return (int)this["TimePeriod"]; }
+                get { return (int)this["Business_ID"]; }
+                set { this["Business_ID"] = value; }
+            }
+
+            public int Office_ID
+            {
+                get { return (int)this["Office_ID"]; }
+                set { this["Office_ID"] = value; }
+            }
+
+            public int User_ID
+            {
+                get { return (int)this["User_ID"]; }
+                set { this["User_ID"] = value; }
+            }
+
+            public string PlannerName
+            {
+                get { return (string)this["PlannerName"]; }
+                set { this["PlannerName"] = value; }
+            }
+
+            public byte TimePeriod
+            {
+                get { return (byte)this["TimePeriod"]; }
                 set { this["TimePeriod"] = value; }
             }
 
-            public int RowHeight
+            public byte RowHeight
             {
-                get { return (int)this["RowHeight"]; }
+                get { return (byte)this["RowHeight"]; }
                 set { this["RowHeight"] = value; }
             }
 
@@ -119,6 +159,78 @@ namespace OPUS.Data.Scheduler
             {
                 get { return (DateTime)this["EndTime"]; }
                 set { this["EndTime"] = value; }
+            }
+
+            public bool ShowEmpHours
+            {
+                get { return (bool)this["ShowEmpHours"]; }
+                set { this["ShowEmpHours"] = value; }
+            }
+
+            public bool ShowWhenEmpWorks
+            {
+                get { return (bool)this["ShowWhenEmpWorks"]; }
+                set { this["ShowWhenEmpWorks"] = value; }
+            }
+
+            public bool ShowEmployeeResource
+            {
+                get { return (bool)this["ShowEmployeeResource"]; }
+                set { this["ShowEmployeeResource"] = value; }
+            }
+
+            public short ShowWeekDay
+            {
+                get { return (short)this["ShowWeekDay"]; }
+                set { this["ShowWeekDay"] = value; }
+            }
+
+            public int Colour
+            {
+                get { return (int)this["Colour"]; }
+                set { this["Colour"] = value; }
+            }
+
+            public int BGColour
+            {
+                get { return (int)this["BGColour"]; }
+                set { this["BGColour"] = value; }
+            }
+
+            public bool Private
+            {
+                get { return (bool)this["Private"]; }
+                set { this["Private"] = value; }
+            }
+
+            public bool PrideBar
+            {
+                get { return (bool)this["PrideBar"]; }
+                set { this["PrideBar"] = value; }
+            }
+
+            public string FontName
+            {
+                get { return (string)this["FontName"]; }
+                set { this["FontName"] = value; }
+            }
+
+            public short FontSize
+            {
+                get { return (short)this["FontSize"]; }
+                set { this["FontSize"] = value; }
+            }
+
+            public bool FontBold
+            {
+                get { return (bool)this["FontBold"]; }
+                set { this["FontBold"] = value; }
+            }
+
+            public bool FontItalic
+            {
+                get { return (bool)this["FontItalic"]; }
+                set { this["FontItalic"] = value; }
             }
         }
 

@@ -46,7 +46,7 @@ namespace OPUS.DataAccess.Main.ExternalService
                     // Running the async request on a pool thread and blocking on Result keeps the
                     // method synchronous without capturing a caller's synchronization context;
                     // failures surface wrapped in AggregateException.
-                    Task<string> tokenTask = TaskEx.Run(async () => await RequestTokenAsync(assertion));
+                    Task<string> tokenTask = Task.Run(async () => await RequestTokenAsync(assertion));
                     string token = tokenTask.Result;
                     return token;
                 }

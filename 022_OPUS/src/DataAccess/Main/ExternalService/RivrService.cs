@@ -49,13 +49,13 @@ namespace OPUS.DataAccess.Main.ExternalService
         public RivCreateOrderResponse CreateOrder(RivrWebserviceSettings settings, object order)
         {
             //Create Task so we can use async inside this non async function.
-            return TaskEx.Run(()=> RivCreateOrderAsync(settings, order)).Result;
+            return Task.Run(()=> RivCreateOrderAsync(settings, order)).Result;
         }
 
         public RivOcrResponse ReadFile(RivrWebserviceSettings settings)
         {
             //Create Task so we can use async inside this non async function.
-            return TaskEx.Run(()=> RivReadFileAsync(settings)).Result;
+            return Task.Run(()=> RivReadFileAsync(settings)).Result;
         }
 
 
