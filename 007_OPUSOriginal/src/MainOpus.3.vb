@@ -10,6 +10,7 @@ Imports OPUS.[Global]
 
 Partial Public Module MainOpus
 
+    Public FakturaOption As String
     Public SamlRakCurrentProviderNo As String
     ''' <summary>
     ''' Stays Nothing outside a provider pass. It is set to Nothing at the start of each scheme year
