@@ -226,6 +226,12 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages
         }
 
 
+        // MsgHeadHandler re-serializes its envelope with the handler's own extra namespaces and encoding.
+        public MemoryStream SerializeMessage(object msgObj, string defaultNamepace)
+        {
+            return SerializeMessage(msgObj, defaultNamepace, ExtraNamespaces(), XmlEncoding);
+        }
+
         public MemoryStream SerializeMessage(object msgObj, string defaultNamepace, List<KeyValuePair<string, string>> extraNamespaces, Encoding enc)
         {
             XmlSerializer serializer;

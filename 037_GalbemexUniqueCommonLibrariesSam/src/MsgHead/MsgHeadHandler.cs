@@ -103,7 +103,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
         public MessageVersion MessageVersion { get { return MessageVersion.v12; } }
 
-        protected override string SerializeToNamespace { get { return Namespaces.MsgHead_2006_05_24.nameSpace; } }
+        protected override string SerializeToNamespace { get { return Namespaces.MsgHead_2006_05_24.Namespace; } }
 
         public string ExternalMessageTypeId
         {
@@ -980,7 +980,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 }
             }
             if (removedSomeContent)
-                xmlStream = SerializeMessage(msgHead, Namespaces.MsgHead_2006_05_24.nameSpace);
+                xmlStream = SerializeMessage(msgHead, Namespaces.MsgHead_2006_05_24.Namespace);
             // Both the original stream and the re-serialized one are rewound, because
             // DeserializeMessage has already read the original to its end.
             xmlStream.Position = 0;

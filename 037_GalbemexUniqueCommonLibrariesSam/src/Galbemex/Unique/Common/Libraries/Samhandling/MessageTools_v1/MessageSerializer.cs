@@ -9,7 +9,7 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Epik
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.AppRec;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Labsvar;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Dialogmelding;
-using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Legemiddelhandtering;
+// using ...Messages.Legemiddelhandtering: no file declares it and nothing here uses it
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15;
 using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav;

@@ -54,6 +54,20 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
 		PERSONER,
 		TJENESTEOVERSIKT,
 		// A message that is carried as it was serialized elsewhere (062's SykemeldingHandler, 023).
-		Proprietary
+		Proprietary,
+		// Kinds that OPUS (022 ExternalMessage.GetMessageType, DataContracts.Message) switches on.
+		// They get values of their own after the others, so no earlier value shifts and ToString of
+		// the members above (the name 074 sends to the server) stays as it was.
+		appointmentBook,
+		apprec,
+		dialog,
+		kithRemmitanceResponse,
+		kithEnvelope,
+		MedaxessHandler,
+		archivemessage,
+		dialogmessage,
+		remittancemessageresponse,
+		remittancemessagesend,
+		timebookingmessage
 	}
 }
