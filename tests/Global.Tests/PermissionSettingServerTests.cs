@@ -42,9 +42,11 @@ namespace OPUS.Global.Tests
         [Fact]
         public void EveryRequestedRightMustBeGranted()
         {
-            var p = Loaded(PermissionOwnerType.Employee, 10, (int)(Permission.Read | Permission.Create));
+            var p = Loaded(PermissionOwnerType.Employee, 10, (int)(Permission.Read | Permission.Create), 12, (int)Permission.FullControl);
             Assert.True(p.HasAccess((Entity)10, Permission.Read | Permission.Create));
             Assert.False(p.HasAccess((Entity)10, Permission.Read | Permission.Modify));
+            // full control brings create, modify and delete with it
+            Assert.True(p.HasAccess((Entity)12, Permission.Create | Permission.Modify | Permission.Delete));
             // no row for the entity: nothing granted
             Assert.False(p.HasAccess((Entity)11, Permission.Read));
         }

@@ -27,7 +27,7 @@ namespace OPUS.Global
         {
             OpusGlobal Global = OpusGlobal.Instance();
             _dsPermission = Global.MainWebService.GetUserPermissionList(userId);
-            _permissionOwnerType = PermissionOwnerType.UserID;
+            _permissionOwnerType = PermissionOwnerType.UserGroup;
         }
 
         public void LoadApplicationPermission()
@@ -42,26 +42,26 @@ namespace OPUS.Global
         {
             OpusGlobal Global = OpusGlobal.Instance();
             _dsPermission = Global.MainWebService.GetEmployeePermissionList(employeeID);
-            _permissionOwnerType = PermissionOwnerType.EmployeeID;
+            _permissionOwnerType = PermissionOwnerType.Employee;
         }
 
         public void LoadBusinessPermission(int businessID)
         {
             OpusGlobal Global = OpusGlobal.Instance();
             _dsPermission = Global.MainWebService.GetBusinessPermissionList(businessID);
-            _permissionOwnerType = PermissionOwnerType.BusinessID;
+            _permissionOwnerType = PermissionOwnerType.Business;
         }
         
          
         /// <summary>
-        /// Permission.None always grants access. Otherwise every requested bit must be present. For
-        /// example, asking for CanAdd|CanChange fails if only CanAdd is granted.
+        /// Permission.NotSet always grants access. Otherwise every requested bit must be present. For
+        /// example, asking for Create|Modify fails if only Create is granted.
         /// </summary>
         public bool HasAccess(Entity entity, Permission requestedPermission)
         {
             bool retVal = false;
 
-            if (requestedPermission != Permission.None)
+            if (requestedPermission != Permission.NotSet)
             {
                 Permission permission = GetPermission(entity);
                 retVal = (requestedPermission & permission) == requestedPermission;
@@ -75,7 +75,7 @@ namespace OPUS.Global
         }
 
         /// <summary>
-        /// CanAddBusiness grants access to any business. Otherwise CanSearch is required, plus a
+        /// All grants access to any business. Otherwise Read is required, plus a
         /// server-side check that the active user's employee belongs to the requested business.
         /// </summary>
         public bool HasAccess(Entity entity, int requestedBusiness_ID)
@@ -83,8 +83,8 @@ namespace OPUS.Global
             bool retVal = false;
 
             Permission permission = GetPermission(entity);
-            retVal = ((int)Permission.CanSearch & (int)permission) == (int)Permission.CanSearch;
-            if (((int)Permission.CanAddBusiness&(int)permission)==(int)Permission.CanAddBusiness)
+            retVal = ((int)Permission.Read & (int)permission) == (int)Permission.Read;
+            if (((int)Permission.All&(int)permission)==(int)Permission.All)
             {
                 retVal=true;
             }
@@ -93,7 +93,7 @@ namespace OPUS.Global
                 //Please note! This method retrieves information from the server and must thus be used with caution, since the permission
                 //object itself does not load all business relations.
                 DataSet ds = OpusGlobal.Instance().MainWebService.GetBusinessByEmployeeID(OpusGlobal.Instance().ActiveUser.Employee_ID);
-                // Reset so that CanSearch alone is not enough without membership of the business.
+                // Reset so that Read alone is not enough without membership of the business.
                 retVal = false;
 
                 for (int i=0; i < ds.Tables["Business"].Rows.Count; i++)
@@ -109,15 +109,15 @@ namespace OPUS.Global
 
         /// <summary>
         /// With nothing loaded, or an owner type of None, everything is allowed. An entity with no
-        /// matching row, or Entity.NONE on a loaded list, gives None. IsAdmin also adds add, change
+        /// matching row, or Entity.NONE on a loaded list, gives NotSet. FullControl also adds create, modify
         /// and delete. Only the first matching row counts.
         /// </summary>
         private Permission GetPermission(Entity entity)
         {
-            Permission permission = Permission.None;
+            Permission permission = Permission.NotSet;
 
 
-            if (_dsPermission != null && this._permissionOwnerType != PermissionOwnerType.None)
+            if (_dsPermission != null && this._permissionOwnerType != PermissionOwnerType.NotSet)
             {
                 if (entity != Entity.NONE)
                 {
@@ -126,9 +126,9 @@ namespace OPUS.Global
                         if (dr.PermissionEntity_ID == (int)entity)
                         {
                             permission = (Permission)dr.Permission;
-                            if (((int)permission & (int)Permission.IsAdmin) > 0)
+                            if (((int)permission & (int)Permission.FullControl) > 0)
                             {
-                                permission = permission | Permission.CanAdd | Permission.CanChange | Permission.CanDelete;
+                                permission = permission | Permission.Create | Permission.Modify | Permission.Delete;
                             }
                             break;
                         }
@@ -137,7 +137,7 @@ namespace OPUS.Global
             }
             else
             {
-                permission = Permission.All;
+                permission = Permission.TotalState;
             }
 
             return permission;

@@ -1967,7 +1967,7 @@ namespace OPUS.Global
                         }
                     }
 
-                    // View permissions are checked from widest to narrowest: View_All, then the
+                    // View permissions are checked from widest to narrowest: All, then the
                     // region (district) of the responsible business, then own business, else only
                     // patients of an employee linked to the user. Region and own scopes also admit
                     // patients with matching external messages. Non-patient customers always pass.
@@ -1976,11 +1976,11 @@ namespace OPUS.Global
                         bool hasAccess = false;
                         if (actorType == ActorType.Patient)
                         {
-                            if (Instance().Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.View_All))
+                            if (Instance().Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.All))
                             {
                                 hasAccess = true;
                             }
-                            else if (Instance().Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.View_Region))
+                            else if (Instance().Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.District))
                             {
                                 if (OPUSPermission.IsDistrictConnectedToActiveUser(newActiveCustomer.RespBusiness_ID))
                                 {
@@ -1991,7 +1991,7 @@ namespace OPUS.Global
                                     hasAccess = HasExternalMessages(newActiveCustomer);
                                 }
                             }
-                            else if (Instance().Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.View_Own))
+                            else if (Instance().Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.Own))
                             {
                                 if (OPUSPermission.IsBusinessConnectedToActiveUser(newActiveCustomer.RespBusiness_ID))
                                 {
@@ -2921,22 +2921,22 @@ namespace OPUS.Global
                     }
                     if (ActiveCustomer.ActorID != 0)
                     {
-                        // This mirrors the view checks in ChangeActiveCustomer, but here View_Own
+                        // This mirrors the view checks in ChangeActiveCustomer, but here Own
                         // compares with the active business, and a user with no linked employee
                         // (Employee_ID 0) keeps access.
                         bool useCustExamGeneral = true;
-                        if (Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.View_All))
+                        if (Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.All))
                         {
                             useCustExamGeneral = false;
                         }
-                        else if (Instance().Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.View_Region))
+                        else if (Instance().Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.District))
                         {
                             if (OPUSPermission.IsDistrictConnectedToActiveUser(ActiveCustomer.RespBusiness_ID))
                             {
                                 useCustExamGeneral = false;
                             }
                         }
-                        else if (Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.View_Own))
+                        else if (Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.Own))
                         {
                             if (OPUSPermission.IsActiveBusinessConnectedToActiveUser() && ActiveCustomer.RespBusiness_ID == ActiveBusiness.ActorID)
                             {
@@ -4798,9 +4798,9 @@ namespace OPUS.Global
 
         /// <summary>
         /// Determines if current user has permission to show current patient
-        /// <para>View_All = 128</para>
-        /// <para>View_Own = 64</para>
-        /// <para>View_Region = 512</para>
+        /// <para>All = 128</para>
+        /// <para>Own = 64</para>
+        /// <para>District = 512</para>
         /// </summary>
         /// <returns></returns>
         public bool HasAccessToActiveCustomer()
@@ -4815,9 +4815,9 @@ namespace OPUS.Global
                 return true;  //As fast exit for other that patients
             }
 
-            bool partlyView = Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.View_Own);
-            bool regionView = Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.View_Region);
-            bool unitView = Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.View_All);
+            bool partlyView = Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.Own);
+            bool regionView = Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.District);
+            bool unitView = Permission.HasAccess(Entity.Patient, OPUS.Main.Permission.All);
 
             if (partlyView)
             {

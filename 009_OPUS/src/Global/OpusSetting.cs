@@ -72,15 +72,15 @@ namespace OPUS.Global
                     SettingType type = (SettingType) ((byte) row["SettingType"]);
                     switch (type)
                     {
-                        case SettingType.DatabaseConstant:
-                        case SettingType.ApplicationLocal:
-                        case SettingType.EmployeeRegistry:
-                        case SettingType.TeamRegistry:
-                        case SettingType.BusinessRegistry:
-                        case SettingType.EnterpriseRegistry:
-                        case SettingType.ComputerRegistry:
-                        case SettingType.RoomRegistry:
-                        case SettingType.OfficeRegistry:
+                        case SettingType.Application:
+                        case SettingType.User:
+                        case SettingType.Employee:
+                        case SettingType.Team:
+                        case SettingType.Business:
+                        case SettingType.Enterprise:
+                        case SettingType.Computer:
+                        case SettingType.Room:
+                        case SettingType.Office:
                         {
                             int ownerIDFromSettingType = this.GetOwnerIDFromSettingType(type);
                             opusGlobal.MainWebService.UpdateRegSetting(ownerIDFromSettingType, settingId, type, settingValue.ToString());
@@ -88,19 +88,19 @@ namespace OPUS.Global
                         }
                         // Staff-advanced values are keyed by two owners, the active employee and
                         // the active business, in that order.
-                        case SettingType.StaffAdvancedRegistry:
+                        case SettingType.EmployeeBusiness:
                         {
-                            int num2 = this.GetOwnerIDFromSettingType(SettingType.EmployeeRegistry);
-                            int num3 = this.GetOwnerIDFromSettingType(SettingType.BusinessRegistry);
+                            int num2 = this.GetOwnerIDFromSettingType(SettingType.Employee);
+                            int num3 = this.GetOwnerIDFromSettingType(SettingType.Business);
                             opusGlobal.MainWebService.UpdateRegSetting(num2, num3, settingId, type, settingValue.ToString());
                             break;
                         }
                         // Room-computer values are keyed by the active user and the active
                         // computer, in that order.
-                        case SettingType.RoomComputerRegistry:
+                        case SettingType.UserComputer:
                         {
-                            int num4 = this.GetOwnerIDFromSettingType(SettingType.ApplicationLocal);
-                            int num5 = this.GetOwnerIDFromSettingType(SettingType.ComputerRegistry);
+                            int num4 = this.GetOwnerIDFromSettingType(SettingType.User);
+                            int num5 = this.GetOwnerIDFromSettingType(SettingType.Computer);
                             opusGlobal.MainWebService.UpdateRegSetting(num4, num5, settingId, type, settingValue.ToString());
                             break;
                         }
@@ -131,7 +131,7 @@ namespace OPUS.Global
             {
                 DataRow row = dataRowArray[0];
                 int settingId = (int) row["SettingId"];
-                if ((settingType == SettingType.StaffAdvancedRegistry) || (settingType == SettingType.RoomComputerRegistry))
+                if ((settingType == SettingType.EmployeeBusiness) || (settingType == SettingType.UserComputer))
                 {
                     opusGlobal.MainWebService.UpdateRegSetting(ownerId1, ownerId2, settingId, settingType, settingValue);
                 }
@@ -156,7 +156,7 @@ namespace OPUS.Global
             {
                 DataRow row = dataRowArray[0];
                 int settingId = (int) row["SettingId"];
-                if ((settingType == SettingType.StaffAdvancedRegistry) || (settingType == SettingType.RoomComputerRegistry))
+                if ((settingType == SettingType.EmployeeBusiness) || (settingType == SettingType.UserComputer))
                 {
                     System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", settingType));
                     throw new OpusException("Wrong SettingType");
@@ -177,23 +177,23 @@ namespace OPUS.Global
             {
                 switch (setting.SettingType)
                 {
-                    case SettingType.ApplicationGlobalGroup:
-                    case SettingType.DatabaseGlobalGroup:
+                    case SettingType.GroupEconomic:
+                    case SettingType.GroupLocation:
                     {
                         System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", setting.SettingType));
                         throw new OpusException("Wrong SettingType");
                     }
-                    case SettingType.StaffAdvancedRegistry:
+                    case SettingType.EmployeeBusiness:
                     {
-                        int ownerIDFromSettingType = this.GetOwnerIDFromSettingType(SettingType.EmployeeRegistry);
-                        int num2 = this.GetOwnerIDFromSettingType(SettingType.BusinessRegistry);
+                        int ownerIDFromSettingType = this.GetOwnerIDFromSettingType(SettingType.Employee);
+                        int num2 = this.GetOwnerIDFromSettingType(SettingType.Business);
                         opusGlobal.MainWebService.UpdateRegSetting(ownerIDFromSettingType, num2, setting.SettingId, setting.SettingType, setting.ValueToString());
                         break;
                     }
-                    case SettingType.RoomComputerRegistry:
+                    case SettingType.UserComputer:
                     {
-                        int num3 = this.GetOwnerIDFromSettingType(SettingType.ApplicationLocal);
-                        int num4 = this.GetOwnerIDFromSettingType(SettingType.ComputerRegistry);
+                        int num3 = this.GetOwnerIDFromSettingType(SettingType.User);
+                        int num4 = this.GetOwnerIDFromSettingType(SettingType.Computer);
                         opusGlobal.MainWebService.UpdateRegSetting(num3, num4, setting.SettingId, setting.SettingType, setting.ValueToString());
                         break;
                     }
@@ -215,10 +215,10 @@ namespace OPUS.Global
             {
                 switch (setting.SettingType)
                 {
-                    case SettingType.ApplicationGlobalGroup:
-                    case SettingType.DatabaseGlobalGroup:
-                    case SettingType.StaffAdvancedRegistry:
-                    case SettingType.RoomComputerRegistry:
+                    case SettingType.GroupEconomic:
+                    case SettingType.GroupLocation:
+                    case SettingType.EmployeeBusiness:
+                    case SettingType.UserComputer:
                         System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", setting.SettingType));
                         throw new OpusException("Wrong SettingType");
                 }
@@ -239,7 +239,7 @@ namespace OPUS.Global
             {
                 DataRow row = dataRowArray[0];
                 int settingId = (int) row["SettingId"];
-                if ((settingType == SettingType.StaffAdvancedRegistry) || (settingType == SettingType.RoomComputerRegistry))
+                if ((settingType == SettingType.EmployeeBusiness) || (settingType == SettingType.UserComputer))
                 {
                     System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", settingType));
                     throw new OpusException("Wrong SettingType");
@@ -261,7 +261,7 @@ namespace OPUS.Global
             {
                 DataRow row = dataRowArray[0];
                 int settingId = (int) row["SettingId"];
-                if ((settingType == SettingType.StaffAdvancedRegistry) || (settingType == SettingType.RoomComputerRegistry))
+                if ((settingType == SettingType.EmployeeBusiness) || (settingType == SettingType.UserComputer))
                 {
                     opusGlobal.MainWebService.DeleteRegSetting(ownerId1, ownerId2, settingId, settingType);
                 }
@@ -310,26 +310,26 @@ namespace OPUS.Global
             object GlobalGroup = null;
             switch (settingType)
             {
-                case SettingType.ApplicationGlobalGroup:
+                case SettingType.GroupEconomic:
                     // Economic group lookup passes three owners: enterprise, business and
                     // employee.
-                    GlobalGroup = opusGlobal.MainWebService.GetRegSettingGroupEconomic(this.GetOwnerIDFromSettingType(SettingType.EnterpriseRegistry), this.GetOwnerIDFromSettingType(SettingType.BusinessRegistry), this.GetOwnerIDFromSettingType(SettingType.EmployeeRegistry), setting2.SettingId);
+                    GlobalGroup = opusGlobal.MainWebService.GetRegSettingGroupEconomic(this.GetOwnerIDFromSettingType(SettingType.Enterprise), this.GetOwnerIDFromSettingType(SettingType.Business), this.GetOwnerIDFromSettingType(SettingType.Employee), setting2.SettingId);
                     break;
 
-                case SettingType.DatabaseGlobalGroup:
+                case SettingType.GroupLocation:
                     // Location group lookup passes three owners: office, room and computer.
-                    GlobalGroup = opusGlobal.MainWebService.GetRegSettingGroupLocation(this.GetOwnerIDFromSettingType(SettingType.OfficeRegistry), this.GetOwnerIDFromSettingType(SettingType.RoomRegistry), this.GetOwnerIDFromSettingType(SettingType.ComputerRegistry), setting2.SettingId);
+                    GlobalGroup = opusGlobal.MainWebService.GetRegSettingGroupLocation(this.GetOwnerIDFromSettingType(SettingType.Office), this.GetOwnerIDFromSettingType(SettingType.Room), this.GetOwnerIDFromSettingType(SettingType.Computer), setting2.SettingId);
                     break;
 
-                case SettingType.StaffAdvancedRegistry:
-                    GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(SettingType.EmployeeRegistry), this.GetOwnerIDFromSettingType(SettingType.BusinessRegistry), setting2.SettingId, settingType);
+                case SettingType.EmployeeBusiness:
+                    GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(SettingType.Employee), this.GetOwnerIDFromSettingType(SettingType.Business), setting2.SettingId, settingType);
                     break;
 
-                case SettingType.RoomComputerRegistry:
-                    GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(SettingType.ApplicationLocal), this.GetOwnerIDFromSettingType(SettingType.ComputerRegistry), setting2.SettingId, settingType);
+                case SettingType.UserComputer:
+                    GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(SettingType.User), this.GetOwnerIDFromSettingType(SettingType.Computer), setting2.SettingId, settingType);
                     break;
 
-                case SettingType.ApplicationLocal:
+                case SettingType.User:
                     GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(settingType), setting2.SettingId, settingType);
                     break;
 
@@ -381,8 +381,8 @@ namespace OPUS.Global
 
         /// <summary>
         /// Reads at an explicitly chosen scope. The scope must suit the setting: business,
-        /// enterprise and staff scopes require an ApplicationGlobalGroup definition, and office,
-        /// room and computer scopes require a DatabaseGlobalGroup definition.
+        /// enterprise and staff scopes require a GroupEconomic definition, and office,
+        /// room and computer scopes require a GroupLocation definition.
         /// </summary>
         public object GetSetting(int groupCode, byte settingCode, SettingType settingType)
         {
@@ -394,20 +394,20 @@ namespace OPUS.Global
             object GlobalGroup = null;
             switch (settingType)
             {
-                case SettingType.StaffAdvancedRegistry:
+                case SettingType.EmployeeBusiness:
                 {
-                    if (settingType2 != SettingType.ApplicationGlobalGroup)
+                    if (settingType2 != SettingType.GroupEconomic)
                     {
                         System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", setting.SettingType));
                         throw new OpusException("Wrong SettingType");
                     }
-                    GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(SettingType.EmployeeRegistry), this.GetOwnerIDFromSettingType(SettingType.BusinessRegistry), setting.SettingId, settingType);
+                    GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(SettingType.Employee), this.GetOwnerIDFromSettingType(SettingType.Business), setting.SettingId, settingType);
                     break;
                 }
-                case SettingType.BusinessRegistry:
-                case SettingType.EnterpriseRegistry:
+                case SettingType.Business:
+                case SettingType.Enterprise:
                 {
-                    if (settingType2 != SettingType.ApplicationGlobalGroup)
+                    if (settingType2 != SettingType.GroupEconomic)
                     {
                         System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", setting.SettingType));
                         throw new OpusException("Wrong SettingType");
@@ -415,17 +415,17 @@ namespace OPUS.Global
                     GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(settingType), setting.SettingId, settingType);
                     break;
                 }
-                case SettingType.ApplicationGlobalGroup:
-                case SettingType.DatabaseGlobalGroup:
+                case SettingType.GroupEconomic:
+                case SettingType.GroupLocation:
                 {
                     System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", setting.SettingType));
                     throw new OpusException("Wrong SettingType");
                 }
-                case SettingType.OfficeRegistry:
-                case SettingType.RoomRegistry:
-                case SettingType.ComputerRegistry:
+                case SettingType.Office:
+                case SettingType.Room:
+                case SettingType.Computer:
                 {
-                    if (settingType2 != SettingType.DatabaseGlobalGroup)
+                    if (settingType2 != SettingType.GroupLocation)
                     {
                         System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", setting.SettingType));
                         throw new OpusException("Wrong SettingType");
@@ -433,17 +433,17 @@ namespace OPUS.Global
                     GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(settingType), setting.SettingId, settingType);
                     break;
                 }
-                case SettingType.ApplicationLocal:
+                case SettingType.User:
                 {
                     GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(settingType), setting.SettingId, settingType);
                     break;
                 }
-                case SettingType.DatabaseConstant:
+                case SettingType.Application:
                 {
                     GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(settingType), setting.SettingId, settingType);
                     break;
                 }
-                case SettingType.EmployeeRegistry:
+                case SettingType.Employee:
                 {
                     GlobalGroup = opusGlobal.MainWebService.GetRegSetting(this.GetOwnerIDFromSettingType(settingType), setting.SettingId, settingType);
                     break;
@@ -466,8 +466,8 @@ namespace OPUS.Global
             Setting setting = this.CreateSetting(groupCode, settingCode);
             switch (setting.SettingType)
             {
-                case SettingType.StaffAdvancedRegistry:
-                case SettingType.RoomComputerRegistry:
+                case SettingType.EmployeeBusiness:
+                case SettingType.UserComputer:
                     setting.DBValue = opusGlobal.MainWebService.GetRegSetting(owner_ID_1, owner_ID_2, setting.SettingId, setting.SettingType);
                     return setting;
 
@@ -484,8 +484,8 @@ namespace OPUS.Global
             // The requested scope, not the setting's own type, decides which branch runs.
             switch (settingType)
             {
-                case SettingType.StaffAdvancedRegistry:
-                case SettingType.RoomComputerRegistry:
+                case SettingType.EmployeeBusiness:
+                case SettingType.UserComputer:
                     setting.DBValue = opusGlobal.MainWebService.GetRegSetting(owner_ID_1, owner_ID_2, setting.SettingId, settingType);
                     return setting.Value;
 
@@ -501,11 +501,11 @@ namespace OPUS.Global
             Setting setting = this.CreateSetting(groupCode, settingCode);
             switch (setting.SettingType)
             {
-                case SettingType.DatabaseConstant:
-                case SettingType.ApplicationGlobalGroup:
-                case SettingType.StaffAdvancedRegistry:
-                case SettingType.DatabaseGlobalGroup:
-                case SettingType.RoomComputerRegistry:
+                case SettingType.Application:
+                case SettingType.GroupEconomic:
+                case SettingType.EmployeeBusiness:
+                case SettingType.GroupLocation:
+                case SettingType.UserComputer:
                     System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", setting.SettingType));
                     throw new OpusException("Wrong SettingType");
             }
@@ -520,11 +520,11 @@ namespace OPUS.Global
             // The check uses the definition's type, but the read uses the settingType passed in.
             switch (setting.SettingType)
             {
-                case SettingType.DatabaseConstant:
-                case SettingType.ApplicationGlobalGroup:
-                case SettingType.StaffAdvancedRegistry:
-                case SettingType.DatabaseGlobalGroup:
-                case SettingType.RoomComputerRegistry:
+                case SettingType.Application:
+                case SettingType.GroupEconomic:
+                case SettingType.EmployeeBusiness:
+                case SettingType.GroupLocation:
+                case SettingType.UserComputer:
                     System.Diagnostics.Trace.WriteLine(string.Format("Wrong SettingType '{0}'", setting.SettingType));
                     throw new OpusException("Wrong SettingType");
             }
@@ -589,47 +589,47 @@ namespace OPUS.Global
             OpusGlobal opusGlobal = OpusGlobal.Instance();
             switch (settingType)
             {
-                case SettingType.DatabaseConstant:
+                case SettingType.Application:
                     userID = 0;
                     break;
 
-                case SettingType.ApplicationLocal:
+                case SettingType.User:
                     userID = opusGlobal.ActiveUser.UserID;
                     break;
 
-                case SettingType.ApplicationGlobalGroup:
+                case SettingType.GroupEconomic:
                     userID = -1;
                     break;
 
-                case SettingType.EmployeeRegistry:
+                case SettingType.Employee:
                     userID = opusGlobal.ActiveEmployee.ActorID;
                     break;
 
-                case SettingType.TeamRegistry:
+                case SettingType.Team:
                     userID = opusGlobal.ActiveTeam.TeamID;
                     break;
 
-                case SettingType.BusinessRegistry:
+                case SettingType.Business:
                     userID = opusGlobal.ActiveBusiness.ActorID;
                     break;
 
-                case SettingType.EnterpriseRegistry:
+                case SettingType.Enterprise:
                     userID = opusGlobal.ActiveEnterprise.ActorID;
                     break;
 
-                case SettingType.DatabaseGlobalGroup:
+                case SettingType.GroupLocation:
                     userID = -1;
                     break;
 
-                case SettingType.ComputerRegistry:
+                case SettingType.Computer:
                     userID = opusGlobal.ActiveComputer.ComputerID;
                     break;
 
-                case SettingType.RoomRegistry:
+                case SettingType.Room:
                     userID = opusGlobal.ActiveRoom.RoomID;
                     break;
 
-                case SettingType.OfficeRegistry:
+                case SettingType.Office:
                     userID = opusGlobal.ActiveOffice.OfficeID;
                     break;
 
