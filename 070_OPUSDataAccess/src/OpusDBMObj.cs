@@ -364,6 +364,14 @@ namespace OPUS.DataAccess
 		}
 		#endregion
 		
+		internal void Add(string name, string fieldname, string foreignTablename, string foreignFieldname)
+		{
+			Add(name, fieldname, foreignTablename, foreignFieldname, OpusAppVer.Opus51, 0, "");
+		}
+		internal void Add(string name, string fieldname, string foreignTablename, string foreignFieldname, OpusAppVer appVer, short modifiedVer)
+		{
+			Add(name, fieldname, foreignTablename, foreignFieldname, appVer, modifiedVer, "");
+		}
 		internal void Add(string name, string fieldname, string foreignTablename, string foreignFieldname, OpusAppVer appVer, short modifiedVer, string description)
 		{
 			Add(new ForeignKey(Table, name, fieldname, foreignTablename, foreignFieldname, appVer, modifiedVer, description));
@@ -746,6 +754,10 @@ namespace OPUS.DataAccess
 				_indexIndex.Add(_index.Name, iNum++);
 				_count = (byte)_indexes.Count;
 			}
+		}
+		internal void Add(string name, bool unique, params string[] fields)
+		{
+			Add(new Index(name, unique, OpusAppVer.Opus51, 0, fields));
 		}
 		internal void Add(string name, bool unique, OpusAppVer appVer, short modifiedVer, params string[] fields)
 		{

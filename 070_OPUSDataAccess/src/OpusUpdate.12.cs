@@ -25,8 +25,6 @@ namespace OPUS.DataAccess
 
         #region Vuxna
 
-        private IDM DM { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
         [OpusDB(1854, OpusAppVer.Opus70, 1854, OPUS.Main.OpusBuild.General)]
         public void Update1854()

@@ -19,9 +19,6 @@ namespace OPUS.DataAccess
     /// </summary>
     internal partial class OpusUpdate
     {
-        private IDM DM { get; set; }
-        private DBFetcher DBFetcher { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
         [OpusDB(1881, OpusAppVer.Opus70, 1881, OPUS.Main.OpusBuild.General)]
         public void Update1881()

@@ -13,8 +13,6 @@ namespace OPUS.DataAccess
     /// </summary>
     partial class OpusUpdate
     {
-        IDM DM { get; set; }
-        MSSQLDM MSSQLDM { get; set; }
 
         /// <summary>
         /// Doubles single quotes so the value can sit inside a '...' SQL literal, and turns null

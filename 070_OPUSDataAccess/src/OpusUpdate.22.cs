@@ -16,8 +16,6 @@ namespace OPUS.DataAccess
     {
         #region Properties
 
-        private IDM DM { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
         #endregion
 

@@ -658,11 +658,6 @@ WHERE ExternalService_GUID = '84F71B0C-6ADA-446D-A4DA-81323865537D' AND URL2 = '
         /// The getter casts DM, so it throws InvalidCastException when DM holds another data
         /// manager type.
         /// </summary>
-        private MSSQLDM MSSQLDM
-        {
-            get { return (MSSQLDM)DM; }
-            set { _objDM = value; }
-        }
 
         [OpusDB(226, OpusAppVer.Opus51, 226, OPUS.Main.OpusBuild.General)]
         public void UpdateClassic_226()

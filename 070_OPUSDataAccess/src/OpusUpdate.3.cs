@@ -7,8 +7,6 @@ namespace OPUS.DataAccess
     /// </summary>
     internal partial class OpusUpdate
     {
-        private IDM DM { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
         [OpusDB(1394, OpusAppVer.Opus60, 1394, OPUS.Main.OpusBuild.General)]
         public void Update1394()

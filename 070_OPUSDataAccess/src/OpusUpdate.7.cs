@@ -12,8 +12,6 @@ namespace OPUS.DataAccess
     /// </summary>
     internal partial class OpusUpdate
     {
-        private IDM DM { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
         [OpusDB(1632, OpusAppVer.Opus62, 1632)]
         public void Update1632()

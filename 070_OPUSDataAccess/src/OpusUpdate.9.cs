@@ -14,8 +14,6 @@ namespace OPUS.DataAccess
         /// Schema objects are created, dropped and checked through DM. Literal SQL statements go
         /// through MSSQLDM.
         /// </summary>
-        private IDM DM { get; set; }
-        private MSSQLDM MSSQLDM { get; set; }
 
         #region Update to 70
 

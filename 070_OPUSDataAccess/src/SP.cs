@@ -83,6 +83,19 @@ namespace OPUS.DataAccess
 		/// <summary>
 		/// The parameterised constructors chain to the parameterless one, so none of them sets DB.
 		/// </summary>
+		internal SP(string spName, OpusAppVer appVer) : this(spName, appVer, 0, "")
+		{
+		}
+
+		internal SP(string spName, OpusAppVer appVer, short modVer) : this(spName, appVer, modVer, "")
+		{
+		}
+
+		internal SP(string spName, OpusAppVer appVer, short modVer, OpusAppVer opus_71, short opus71Version)
+			: this(spName, appVer, modVer, "", opus_71, opus71Version)
+		{
+		}
+
 		internal SP(string spName, OpusAppVer appVer, short modVer, string description) 
 			: this() 
 		{ 

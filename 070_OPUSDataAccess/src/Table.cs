@@ -91,6 +91,10 @@ namespace OPUS.DataAccess
 			Description = "";
 		}
 
+		internal Table(string name, OpusAppVer appVer, short modifiedVer) : this(name, appVer, modifiedVer, "")
+		{
+		}
+
 		internal Table(string name, OpusAppVer appVer, short modifiedVer, string description) : this()
 		{
 			Name = name;

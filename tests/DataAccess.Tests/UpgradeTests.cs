@@ -1,0 +1,60 @@
+using System.Collections.Generic;
+using System.Linq;
+using OPUS.DataAccess;
+using OPUS.Main;
+using Xunit;
+
+namespace DataAccess.Tests
+{
+    /// <summary>
+    /// Which upgrade steps OpusUpdate runs for a database version and build.
+    /// </summary>
+    public class UpgradeTests
+    {
+        private static List<string> Pending(OpusBuild build, short targetAppVer, int dbVer, Dictionary<short, short> track)
+        {
+            DataDBVersion version = new DataDBVersion();
+            version.AppVer = targetAppVer;
+            version.DBVer = dbVer;
+            version.CurrentBuild = build;
+            OpusUpdate update = new OpusUpdate(version, new MSSQLDM());
+            return update.GetPendingSteps(track).Select(m => m.Name).ToList();
+        }
+
+        [Fact]
+        public void Steps_AfterTheDatabaseVersion_ForItsBuild_InOrder()
+        {
+            var track = new Dictionary<short, short> { { 60, 1100 } };
+            List<string> norway = Pending(OpusBuild.Norway, 60, 601100, track);
+            List<string> sweden = Pending(OpusBuild.Sweden, 60, 601100, track);
+
+            Assert.Equal(new[] { "Update1101", "Update1102", "Update1104" }, norway.Take(3));
+            Assert.DoesNotContain("Update1100", norway);
+            Assert.DoesNotContain("Update1103", norway);
+            Assert.Equal(new[] { "Update1101", "Update1102", "Update1103", "Update1105" }, sweden.Take(4));
+        }
+
+        [Fact]
+        public void Steps_OfLaterProgramVersions_AreNotRun()
+        {
+            // Update1969 belongs to 7.1: a program of version 6.0 leaves it for later.
+            var track = new Dictionary<short, short> { { 60, 1100 } };
+
+            Assert.DoesNotContain("Update1969", Pending(OpusBuild.Norway, 60, 601100, track));
+            Assert.Contains("Update1969", Pending(OpusBuild.Norway, 71, 601100, track));
+        }
+
+        [Fact]
+        public void Steps_NewerThanTheTrackedVersionOfTheirProgramVersion_RunAgain()
+        {
+            // A database at 7.1 whose 6.0 steps were tracked only up to 1100 gets the later 6.0
+            // steps too.
+            var track = new Dictionary<short, short> { { 60, 1100 }, { 71, 2500 } };
+
+            List<string> steps = Pending(OpusBuild.Norway, 71, 712500, track);
+
+            Assert.Contains("Update1101", steps);
+            Assert.DoesNotContain("Update1100", steps);
+        }
+    }
+}
