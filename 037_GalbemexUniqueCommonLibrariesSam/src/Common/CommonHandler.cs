@@ -44,6 +44,18 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return null;
         }
 
+        /// <summary>The nearest target on the stack that is a T, or null when there is none (an optional parent).</summary>
+        protected T GetNonMandatoryTarget<T>() where T : class
+        {
+            return GetTarget<T>();
+        }
+
+        /// <summary>The type of the current target, or null when nothing is targeted.</summary>
+        protected Type GetTargetType()
+        {
+            return TargetStack.Count == 0 ? null : TargetStack.Peek().GetType();
+        }
+
         /// <summary>
         /// Pushes the next item of the collection; at the end the enumerator starts over and false is
         /// returned.
@@ -153,9 +165,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             nationality = GetCSValue(hcp?.Nationality);
         }
 
+        // The Add* methods' trailing arguments default to null: OPUS (022 KITHXmlHelper) passes only the leading ones.
         public void AddHCPTarget(string typeHealthcareProfessional, string roleToPatient,
                                  string familyName, string middleName, string givenName,
-                                 DateTime? dateOfBirth, string sex, string nationality)
+                                 DateTime? dateOfBirth = null, string sex = null, string nationality = null)
         {
             var parent = GetTarget<IHealthcareProfessionalParent>();
             var hcp = parent.CreateHealthcareProfessional();
@@ -212,7 +225,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
 
         public void AddPatientTarget(string familyName, string middleName, string givenName,
-                                     DateTime? dateOfBirth, string sex, string nationality)
+                                     DateTime? dateOfBirth = null, string sex = null, string nationality = null)
         {
             var parent = GetTarget<IPatientParent>();
             var patient = parent.CreatePatient();
@@ -245,7 +258,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             typeOrganisation = GetCVValue(org?.TypeOrganisation);
         }
 
-        public void AddOrganisationTarget(string organisationName, string typeOrganisation)
+        public void AddOrganisationTarget(string organisationName, string typeOrganisation = null)
         {
             var parent = GetTarget<IOrganisationParent>();
             var org = parent.CreateOrganisation();
@@ -323,7 +336,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         }
 
         public void AddAddress(string type, string streetAdr, string postalCode, string city,
-                               string postbox, string county, string country)
+                               string postbox = null, string county = null, string country = null)
         {
             var parent = GetTarget<IAddressParent>();
             var address = parent.CreateAddress();

@@ -87,6 +87,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             get { return MessageVersion.v12; }
         }
 
+        // IMessage.Validate, as the other handlers do it: serialize with the schema check.
+        public void Validate() {
+            SerializeMessage(true);
+        }
+
         /// <summary>
         /// Must match the namespace CreateHandler checks for. A message in the 2013-01-23 namespace
         /// is routed to the version 1.1 handler instead.
@@ -134,7 +139,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         /// Reuses an existing root, so calling this after the parameterless constructor overwrites
         /// the case type fields and keeps any notes or requests already added.
         /// </summary>
-        public void CreateDialogmelding(string sakstypeKodet, string sakstypeKodeverk, string sakstype) {
+        // OPUS (022 KITHXmlHelper) calls these with only their leading arguments; the rest default to null.
+        public void CreateDialogmelding(string sakstypeKodet = null, string sakstypeKodeverk = null, string sakstype = null) {
             if (_dialogmelding == null) {
                 _dialogmelding = new Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Dialogmelding.XmlClasses.Dialogmelding();
             }
@@ -170,10 +176,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             dokIdForesp = target.__DokIdForesp;
         }
 
-        public void AddForesporselTarget(string typeForesp, string typeForespKodeverk, string sporsmaal, string formaal, 
-            string begrunnelse, string hastegrad,
-            DateTime? fraDato, DateTime? tilDato,
-            string typeJournalinfo, string dokIdForesp) {
+        public void AddForesporselTarget(string typeForesp, string typeForespKodeverk, string sporsmaal, string formaal = null, 
+            string begrunnelse = null, string hastegrad = null,
+            DateTime? fraDato = null, DateTime? tilDato = null,
+            string typeJournalinfo = null, string dokIdForesp = null) {
             var foresporsel = new Foresporsel();
             foresporsel.__TypeForesp = GetCV(typeForespKodeverk, typeForesp);
             foresporsel.__Sporsmal = sporsmaal;
@@ -228,8 +234,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             }
         }
 
-        public void AddRollerRelatertNotatTarget(string rolleNotat, string rolleToPatient,
-            string rolleToPatientKodeverk) {
+        public void AddRollerRelatertNotatTarget(string rolleNotat = null, string rolleToPatient = null,
+            string rolleToPatientKodeverk = null) {
             // Throws through GetTarget if no element that can hold roles is currently targeted.
             // The collection is created lazily on the first role.
             var rollerRelatertNotatParent = GetTarget<IRollerRelatertNotatCollectionParent>();
@@ -268,8 +274,8 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         /// PushDialogmelding resets the target first.
         /// </summary>
         public void AddNotatTarget(string temaKodet, string temaKodetKodeverk, string tema, string tekstNotatInnhold,
-            string merknad,
-            string dokIdNotat, DateTime? datoNotat) {
+            string merknad = null,
+            string dokIdNotat = null, DateTime? datoNotat = null) {
             var notat = new Notat();
             notat.__TemaKodet = GetCV(temaKodetKodeverk, temaKodet);
             notat.__Tema = tema;

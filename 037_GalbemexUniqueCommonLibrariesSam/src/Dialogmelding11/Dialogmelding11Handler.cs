@@ -50,6 +50,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
         public MessageType MessageType { get { return MessageType.DIALOGMELDING; } }
         public MessageVersion MessageVersion { get { return MessageVersion.v11; } }
 
+        // IMessage.Validate, as the other handlers do it: serialize with the schema check.
+        public void Validate() { SerializeMessage(true); }
+
 
         protected override object RootNode
         {
