@@ -659,9 +659,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             if (doc.__ContentType != null)
                 contentType = doc.__ContentType.__V;
         }
+        // OPUS (022 KITHXmlHelper) passes only the leading arguments of AddDocumentTarget and AddRefDocTarget.
         public void AddDocumentTarget(string contentType, string contentDescription,
-            string contentCategory, string consent, string annotation,
-            DateTime? fromDate, DateTime? toDate, string oidRef, string enquiryRefId)
+            string contentCategory, string consent, string annotation = null,
+            DateTime? fromDate = null, DateTime? toDate = null, string oidRef = null, string enquiryRefId = null)
         {
             MsgHead msgHead = PushMsgHead();
             if (msgHead.__DocumentCollection == null)
@@ -724,9 +725,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
                 throw new MandatoryTagMissingException("RefDoc");
             PushTarget(doc.__RefDoc);
         }
-        public void AddRefDocTarget(DateTime? issueDate, string msgType, string documentId,
-            string mimeType, string description, string compression,
-            string fileReference)
+        public void AddRefDocTarget(DateTime? issueDate, string msgType, string documentId = null,
+            string mimeType = null, string description = null, string compression = null,
+            string fileReference = null)
         {
             var doc = GetTarget<Document>();
             var refDoc = new RefDoc();
