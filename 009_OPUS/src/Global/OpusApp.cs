@@ -224,7 +224,7 @@ namespace OPUS.Global
 
 		public bool UsesActiveDirectory
 		{
-			get{ return _membershipProviderType == OPUS.Main.OpusMembershipProviderType.AdProvider; }
+			get{ return _membershipProviderType == OPUS.Main.OpusMembershipProviderType.DomainMembershipProvider; }
 		}
 
 		public OPUS.Main.OpusMembershipProviderType MembershipProviderType
@@ -241,10 +241,10 @@ namespace OPUS.Global
 				case OPUS.Main.OpusMembershipProviderType.None:
 					tmpstr = "(None)";
 					break;
-				case OPUS.Main.OpusMembershipProviderType.OpusProvider:
+				case OPUS.Main.OpusMembershipProviderType.OpusMembershipProvider:
 					tmpstr = "OpusProvider";
 					break;
-				case OPUS.Main.OpusMembershipProviderType.AdProvider:
+				case OPUS.Main.OpusMembershipProviderType.DomainMembershipProvider:
 					tmpstr = "AdProvider";
 					break;
 				default:
@@ -266,12 +266,12 @@ namespace OPUS.Global
 					providerType = OPUS.Main.OpusMembershipProviderType.None;
 					break;
 				case "opusprovider":
-					providerType = OPUS.Main.OpusMembershipProviderType.OpusProvider;
+					providerType = OPUS.Main.OpusMembershipProviderType.OpusMembershipProvider;
 					break;
 				case "domainmembershipprovider":
 				case "adprovider":
 				case "activedirectorymembershipprovider":
-					providerType = OPUS.Main.OpusMembershipProviderType.AdProvider;
+					providerType = OPUS.Main.OpusMembershipProviderType.DomainMembershipProvider;
 					break;
 				default:
 					providerType = OPUS.Main.OpusMembershipProviderType.None;

@@ -180,7 +180,7 @@ namespace OPUS.Global
             // Treatment-done is only looked up for active patients in the Swedish stand-alone
             // dental setup. In every other case it stays false.
             if (!this.Data.HasQuitted &&
-                        OpusGlobal.Instance().App.Country == OPUS.Main.OpusCountry.se &&
+                        OpusGlobal.Instance().App.Country == OPUS.Main.OpusCountry.Sweden &&
                         OpusGlobal.Instance().App.MajorType == OPUS.Main.MajorApplicationType.Dental &&
                         OpusGlobal.Instance().App.MinorType == OPUS.Main.MinorApplicationType.StandAlone)
             {
