@@ -84,23 +84,23 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.GUI
                 case EditionMode.LocalPosLocalBck:
                 {
                     moduleCatalog.AddModule(typeof(ModuleService), InitializationMode.OnDemand);
-                    moduleCatalog.AddModule(typeof(RallavikOnlineClientModule));
+                    moduleCatalog.AddModule(typeof(OpusOnlineClientModule));
                     break;
                 }
                 case EditionMode.LocalPosRemoteBck:
                 {
-                    moduleCatalog.AddModule(typeof(RallavikOnlineClientModule));
+                    moduleCatalog.AddModule(typeof(OpusOnlineClientModule));
                     break;
                 }
                 case EditionMode.RemotePosLocalBck:
                 {
                     moduleCatalog.AddModule(typeof(ModuleService), InitializationMode.OnDemand);
-                    moduleCatalog.AddModule(typeof(RallavikOnlineClientModule));
+                    moduleCatalog.AddModule(typeof(OpusOnlineClientModule));
                     break;
                 }
                 case EditionMode.RemotePosRemoteBck:
                 {
-                    moduleCatalog.AddModule(typeof(RallavikOnlineClientModule));
+                    moduleCatalog.AddModule(typeof(OpusOnlineClientModule));
                     break;
                 }
                 // An unrecognised mode yields an empty catalog, so neither module loads and the
