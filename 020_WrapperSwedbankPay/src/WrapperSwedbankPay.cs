@@ -75,7 +75,7 @@ namespace WrapperSwedbankPay
                              UICulture = GetOpusCulture()
                          };
 
-            Pax = PAXTrmImp_1.Create(config, this);
+            Pax = PAXTrmImp.Create(config, this);
 
             Pax.Start(new SaleApplInfo()
                       {
@@ -658,7 +658,7 @@ namespace WrapperSwedbankPay
         {
         }
 
-        public void EventNotificationHandler(NexoTypes.EventToNotifyEnumeration type, string text)
+        public void EventNotificationHandler(QuaroLin.NexoTypes.EventToNotifyEnumeration type, string text)
         {
         }
 

@@ -9,7 +9,6 @@ using System.Windows.Forms;
 using System.Threading;
 using Belrirex.Connect2T;
 using OPUS.BusinessLogic.Entities;
-using OPUS.Business.Main;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;
@@ -277,6 +276,17 @@ namespace WrapperBelrirex
         {
             get { return base.LatestTransaction; }
             set { base.LatestTransaction = value; }
+        }
+
+        private enum TransactionType
+        {
+            Purchase,
+            ReturnOfGoods
+        }
+
+        public opusPayTerminalResult ResetState()
+        {
+            return opusPayTerminalResult.Failure;
         }
 
         public opusPayTerminalResult CheckPayTerminal()

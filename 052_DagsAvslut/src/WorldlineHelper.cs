@@ -65,7 +65,7 @@ namespace DagsAvslut
         {
             _mainForm.richTextBox1.Clear();
             var config = GetTerminalConfig(payTerminalPhysicalID, salesLocationID);
-            var result = TaskEx.Run<HttpResponseMessage>(async () => await SettlementAsync(config)).Result.Content.ReadAsStringAsync();
+            var result = Task.Run<HttpResponseMessage>(async () => await SettlementAsync(config)).Result.Content.ReadAsStringAsync();
 
             var hej = JsonConvert.DeserializeObject(result.Result).ToString();
             WorldlineLogger.LogToFileResponse(hej);
@@ -140,7 +140,7 @@ namespace DagsAvslut
 
         private TerminalConfig GetTerminalConfig(int payTerminalPhysicalID, string salesLocationID)
         {
-            string filter = "SupportedTermType = " + (int)TerminalType.Worldline  + " AND PTPhysicalID = " + payTerminalPhysicalID;
+            string filter = "SupportedTermType = " + (int)OPUS.BusinessLogic.Entities.PayTerminalBase.PayTerminalTypes.ptWorldline  + " AND PTPhysicalID = " + payTerminalPhysicalID;
             var webService = OpusGlobal.Instance().MainWebService;
             var dataSetTerminals = webService.GetPayTerminals().Tables["PayTerminalPhysical"].Select(filter);
             return new TerminalConfig
