@@ -28,7 +28,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module
     /// Prism module that registers the screens and services, then decides in the background whether
     /// to show the welcome/activation screen or the main navigation.
     /// </summary>
-    public class OpusOnlineClientModule : IModule
+    public class RallavikOnlineClientModule : IModule
     {
         private static readonly ILog Logger = LogManager.GetLogger(MethodBase.GetCurrentMethod().DeclaringType);
         private EditionService _editionService;
@@ -153,7 +153,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module
                         // This is a second repository read, after the one in CheckAccount. If it
                         // throws, the catch below ends the application.
                         var account = _containerProvider.Resolve<IAccountRepository>().GetAccount();
-                        _handler.ServiceConfiguration.AccountNumber = account.ID;
+                        _handler.ServiceConfiguration.AccountNumber = account.AccountID;
                         _handler.SaveConfiguration(ConfigurationSaveMode.Full);
                     }
 

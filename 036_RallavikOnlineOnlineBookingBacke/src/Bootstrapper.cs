@@ -84,23 +84,23 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.GUI
                 case EditionMode.LocalPosLocalBck:
                 {
                     moduleCatalog.AddModule(typeof(ModuleService), InitializationMode.OnDemand);
-                    moduleCatalog.AddModule(typeof(OpusOnlineClientModule));
+                    moduleCatalog.AddModule(typeof(RallavikOnlineClientModule));
                     break;
                 }
                 case EditionMode.LocalPosRemoteBck:
                 {
-                    moduleCatalog.AddModule(typeof(OpusOnlineClientModule));
+                    moduleCatalog.AddModule(typeof(RallavikOnlineClientModule));
                     break;
                 }
                 case EditionMode.RemotePosLocalBck:
                 {
                     moduleCatalog.AddModule(typeof(ModuleService), InitializationMode.OnDemand);
-                    moduleCatalog.AddModule(typeof(OpusOnlineClientModule));
+                    moduleCatalog.AddModule(typeof(RallavikOnlineClientModule));
                     break;
                 }
                 case EditionMode.RemotePosRemoteBck:
                 {
-                    moduleCatalog.AddModule(typeof(OpusOnlineClientModule));
+                    moduleCatalog.AddModule(typeof(RallavikOnlineClientModule));
                     break;
                 }
                 // An unrecognised mode yields an empty catalog, so neither module loads and the

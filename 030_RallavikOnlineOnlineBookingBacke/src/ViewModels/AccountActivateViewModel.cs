@@ -343,7 +343,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
 
                 if (account != null)
                 {
-                    _accountRepository.SaveAccountNumber(account.ID);
+                    _accountRepository.SaveAccountNumber(account.AccountID);
                     _modalDialogService.ShowMessage(Resources.AccountActivateView_Dialog_AccountFound_Body, Resources.AccountActivateView_Dialog_AccountFound_Title, DialogButton.OK, DialogImage.Success);
                     // Module loading and navigation touch UI regions, so they run on the
                     // dispatcher thread rather than the command's worker thread.

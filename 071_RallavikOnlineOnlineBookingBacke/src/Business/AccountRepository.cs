@@ -103,9 +103,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
         /// Returns 0 both when nothing exists and when the call fails or no account is loaded, so
         /// zero does not tell these apart.
         /// </summary>
-        public int GetNumberOfOpusDatabases()
+        public int GetNumberOfRallavikDatabases()
         {
-            List<OpusDatabase> databases = new List<OpusDatabase>();
+            List<RallavikDatabase> databases = new List<RallavikDatabase>();
 
             if (_account != null)
             {

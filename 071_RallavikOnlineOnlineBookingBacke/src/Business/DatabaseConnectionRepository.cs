@@ -70,14 +70,14 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
 
             if(_account != null)
             {
-                List<OpusDatabase> onlineDatabases = GetDatabasesFromOnline();
+                List<RallavikDatabase> onlineDatabases = GetDatabasesFromOnline();
                 SetAndMatchDatabasesFromOnline(onlineDatabases);
             }
 
             return _databaseconnections;
         }
 
-        private void SetAndMatchDatabasesFromOnline(List<OpusDatabase> pOnlineDatabases)
+        private void SetAndMatchDatabasesFromOnline(List<RallavikDatabase> pOnlineDatabases)
         {
             foreach (var newOnlineItem in pOnlineDatabases)
             {
@@ -191,9 +191,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
                 throw;
             }
         }
-        private OpusDatabase GetOpusDatabase(DatabaseConnection pDatabaseconnection)
+        private RallavikDatabase GetOpusDatabase(DatabaseConnection pDatabaseconnection)
         {
-            OpusDatabase onlineDatabase = null;
+            RallavikDatabase onlineDatabase = null;
             try
             {
                 
@@ -266,7 +266,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
                 if (pDatabaseconnection.Opusdatabase == null) return;
                 // Needs _account, which is set only by GetSearchResults. Without a prior search,
                 // or after a failed account fetch, this throws.
-                pDatabaseconnection.Opusdatabase.AccountID = _account.ID;
+                pDatabaseconnection.Opusdatabase.AccountID = _account.AccountID;
                 pDatabaseconnection.Opusdatabase.Active = true;
                 _accountService.AddDatabase(pDatabaseconnection.Opusdatabase);
             }
@@ -287,9 +287,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
                 throw;
             }
         }
-        private List<OpusDatabase> GetDatabasesFromOnline()
+        private List<RallavikDatabase> GetDatabasesFromOnline()
         {
-            var onlineDatabases = new List<OpusDatabase>();
+            var onlineDatabases = new List<RallavikDatabase>();
             if (_account != null)
             {
                 try

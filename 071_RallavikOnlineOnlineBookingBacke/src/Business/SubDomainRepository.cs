@@ -47,7 +47,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
                 // NullReferenceException.
                 _account = GetAccount();
                 if (_account != null)
-                    _mediaController = new MediaController(_account.ID);
+                    _mediaController = new MediaController(_account.AccountID);
             }
             catch (Exception e)
             {
@@ -120,7 +120,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
         {
             var result = new Subdomain();
             // Needs _account; it is null if the account could not be loaded in the constructor.
-            result.AccountID = _account.ID;
+            result.AccountID = _account.AccountID;
             result.FlexibilitySettings = new FlexibilitySettings();
             result.MediaSettings = new MediaSettings();
             return result;

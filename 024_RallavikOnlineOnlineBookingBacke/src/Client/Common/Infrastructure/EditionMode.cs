@@ -1,8 +1,8 @@
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
 {
     /// <summary>
-    /// The Edition app setting parsed by EditionService: the bootstrapper picks modules by the
-    /// point-of-sale/back-end placement names, the client module by the edition names.
+    /// The Edition app setting parsed by EditionService. The files name editions in several sets (the
+    /// bootstrapper by point-of-sale/back-end placement, the view models by edition names): all are here.
     /// </summary>
     public enum EditionMode
     {
@@ -12,6 +12,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
         RemotePosRemoteBck,
         Online,
         Custom,
-        Optimized
+        Optimized,
+        High,
+        WebEdition,
+        Normal,
+        ReadOnly,
+        Standard
     }
 }

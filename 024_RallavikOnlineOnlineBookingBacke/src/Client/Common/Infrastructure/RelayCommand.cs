@@ -4,14 +4,21 @@ using System.Windows.Input;
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
 {
     /// <summary>
-    /// Wraps a parameterless action as an ICommand with an optional enable predicate.
+    /// Wraps an action (with or without the command parameter) as an ICommand with an optional enable predicate.
     /// </summary>
     public class RelayCommand : ICommand
     {
-        private readonly Action _execute;
+        private readonly Action<object> _execute;
         private readonly Func<bool> _canExecute;
 
         public RelayCommand(Action execute, Func<bool> canExecute = null)
+        {
+            if (execute == null) throw new ArgumentNullException(nameof(execute));
+            _execute = p => execute();
+            _canExecute = canExecute;
+        }
+
+        public RelayCommand(Action<object> execute, Func<bool> canExecute = null)
         {
             _execute = execute ?? throw new ArgumentNullException(nameof(execute));
             _canExecute = canExecute;
@@ -25,6 +32,6 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
 
         public bool CanExecute(object parameter) => _canExecute == null || _canExecute();
 
-        public void Execute(object parameter) => _execute();
+        public void Execute(object parameter) => _execute(parameter);
     }
 }

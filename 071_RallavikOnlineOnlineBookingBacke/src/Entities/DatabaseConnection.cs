@@ -1,0 +1,35 @@
+using System;
+using System.Data.SqlClient;
+using Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure;
+using Rallavik.Online.OnlineBooking.Model;
+
+namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities
+{
+    /// <summary>
+    /// A practice database as the client lists it: the local connection details from the
+    /// configuration and/or its online record.
+    /// </summary>
+    public class DatabaseConnection : ObservableObject
+    {
+        public Guid Id { get; set; }
+        public string ServerName { get; set; }
+        public string DatabaseName { get; set; }
+        public string User { get; set; }
+        public string Password { get; set; }
+        public bool RegisteredLocally { get; set; }
+        public bool RegisteredOnline { get; set; }
+        public RallavikDatabase Opusdatabase { get; set; }
+
+        public string ConnectionString => new SqlConnectionStringBuilder
+        {
+            DataSource = ServerName,
+            InitialCatalog = DatabaseName,
+            UserID = User,
+            Password = Password
+        }.ConnectionString;
+
+        public bool AllPropertiesValid =>
+            !string.IsNullOrWhiteSpace(ServerName) && !string.IsNullOrWhiteSpace(DatabaseName)
+            && !string.IsNullOrWhiteSpace(User) && !string.IsNullOrWhiteSpace(Password);
+    }
+}

@@ -1,0 +1,13 @@
+using System.Collections.Generic;
+using Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities;
+
+namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Services
+{
+    public interface IDatabaseConnectionService
+    {
+        DatabaseConnection CreateDatabaseConnection();
+        IEnumerable<DatabaseConnection> GetDatabaseConnections();
+        int TestDatabase(DatabaseConnection databaseConnection);
+        int SaveDatabaseConnection(DatabaseConnection databaseConnection);
+    }
+}
