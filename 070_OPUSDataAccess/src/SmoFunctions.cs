@@ -9,6 +9,7 @@ using Microsoft.SqlServer.Management.Smo;
 using Microsoft.SqlServer;
 using Microsoft.SqlServer.Management.Smo.Agent;
 using OPUS.General;
+using LogFile = Microsoft.SqlServer.Management.Smo.LogFile;
 
 namespace OPUS.DataAccess
 {
