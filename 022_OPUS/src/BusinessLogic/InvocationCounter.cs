@@ -30,6 +30,18 @@ namespace OPUS.BusinessLogic
             return ++_sequenceNumber;
         }
 
+        /// <summary>Stops the clock without ending the event (PerformanceLogger.PauseMeasurement).</summary>
+        public void Pause()
+        {
+            _stopwatch.Stop();
+        }
+
+        /// <summary>Lets the clock run on after Pause.</summary>
+        public void Resume()
+        {
+            _stopwatch.Start();
+        }
+
         public void EventStopped()
         {
             _stopwatch.Stop();

@@ -9,6 +9,25 @@ namespace OPUS.BusinessLogic.Entities
     /// </summary>
     public abstract class PayTerminalBase
     {
+        /// <summary>
+        /// Values for Result.RejectedTransaction (written from the wrappers: they reset it to 0,
+        /// so 0 is the approved state).
+        /// </summary>
+        public enum RejectedTransactionEnum
+        {
+            Godkjent = 0,
+            PaymentFailed = 1
+        }
+
+        /// <summary>
+        /// Values for Result.AuthorizationNeeded (the wrappers reset it to 0: no code needed).
+        /// </summary>
+        public enum AuthNeedEnum
+        {
+            NoCodeNeeded = 0,
+            AuthCodeNeeded = 1
+        }
+
         private string _assemblyFile;
         private string _typeName;
         private string _name;

@@ -3,6 +3,7 @@ namespace OPUS.BusinessLogic.Enums
 {
     public enum SfmResponseType
     {
+        Success = 0,
         ErrorResponse = 1
     }
 }

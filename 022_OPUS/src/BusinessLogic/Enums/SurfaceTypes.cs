@@ -1,0 +1,86 @@
+// Written from its callers (008 OPUS.UI.Components, 007, 070's Journal.Surface column): the original enum is
+// not in the tree, so the values are inferred.
+//  - Crown surfaces are bits that JournalUtils combines: a tooth's marks are an int of these bits, and each group
+//    value (Mesial, LingualToIncisal, Cervical, DistalDistoincisal) is the OR of its two halves, so masking with the
+//    group value and switching picks the half or the whole (Mesial = Occlusal|Buccal etc.).
+//  - RecordGraphicsPanel sorts marks into bands by order: below Root1 crown, Root1 up to Palatinal root, Palatinal
+//    and above the rest; so the root members follow the crown bits and Palatinal starts the third band.
+//  - 007 sets whole-tooth marks with 245760 (Linguoocclusal..Buccoocclusal) and 1023 (the first ten bits).
+//    Its own band thresholds (1024, 16384) are not those of 008, so these values serve 008.
+namespace OPUS.BusinessLogic.Enums
+{
+    public enum SurfaceTypes
+    {
+        None = 0,
+        Occlusal = 1,
+        Buccal = 2,
+        Mesial = 3,
+        Lingual = 4,
+        Incisal = 8,
+        LingualToIncisal = 12,
+        MesialMesiogingival = 16,
+        DistalDistogingival = 32,
+        Cervical = 48,
+        Distoincisal = 64,
+        Distal = 128,
+        MesialMesioincisal = 256,
+        DistoincisalToMesioincisal = 512,
+        DistalDistoincisal = 768,
+        DistooccusoLinguoocclusal = 1024,
+        OcclusalToBuccal = 2048,
+        OcclusalToLingual = 4096,
+        DistooccusoBuccoocclusal = 8192,
+        Linguoocclusal = 16384,
+        MesiooccusoLinguoocclusal = 32768,
+        MesiooccusoBuccoocclusal = 65536,
+        Buccoocclusal = 131072,
+        Root1 = 262144,
+        Root = 262145,
+        Apex = 262146,
+        ApexMesial = 262147,
+        ApexMiddle = 262148,
+        ApexDistal = 262149,
+        RBStart = 262150,
+        RBMStart = 262151,
+        RLStart = 262152,
+        RPMStart = 262153,
+        Palatinal = 262154,
+        Ansigt = 262155,
+        S = 262156,
+        OcclusalEdge = 262157,
+        FlatTop = 262158,
+        FlatBottom = 262159,
+        FlatLeft = 262160,
+        FlatRight = 262161,
+        DistalCorner = 262162,
+        DistalCorners = 262163,
+        DistalOcclusialCorner = 262164,
+        MesialCorner = 262165,
+        MesialLingualCorner = 262166,
+        MesialOcclusialCorner = 262167,
+        MesialOcclusialDistalCorner = 262168,
+        MesialDistalCorners = 262169,
+        LingualCorner = 262170,
+        LingualMesialCorners = 262171,
+        SCB = 262172,
+        SCB1 = 262173,
+        SCB2 = 262174,
+        SCBStart = 262175,
+        SCDStart = 262176,
+        SCLStart = 262177,
+        SCM = 262178,
+        SCM1 = 262179,
+        SCM2 = 262180,
+        SCMStart = 262181,
+        SCO = 262182,
+        SCO1 = 262183,
+        SCO2 = 262184,
+        SCOStart = 262185,
+        SCP = 262186,
+        SCP1 = 262187,
+        SCP2 = 262188,
+        SCPStart = 262189,
+        eFlerflade = 262190,
+        eTyggefladningerFlerflade = 262191
+    }
+}
