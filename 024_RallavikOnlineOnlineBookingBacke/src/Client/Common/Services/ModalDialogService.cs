@@ -34,8 +34,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Services
         }
 
         /// <summary>
-        /// Several names share one WPF icon: Error, Hand and Stop all show Hand; Information shows
-        /// Asterisk; Warning shows Exclamation.
+        /// Several names share one WPF icon: Error, Hand and Stop all show Hand; Information and
+        /// Success show Asterisk; Warning shows Exclamation.
         /// </summary>
         private static MessageBoxImage GetImage(DialogImage image)
         {
@@ -50,6 +50,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Services
                 case DialogImage.Hand:
                     return MessageBoxImage.Hand;
                 case DialogImage.Information:
+                case DialogImage.Success:
                     return MessageBoxImage.Asterisk;
                 case DialogImage.None:
                     return MessageBoxImage.None;
