@@ -1,7 +1,7 @@
 using System;
 using System.Diagnostics;
 using System.Data;
-using OPUS.DataAccess.DBManager;
+using OPUS.DataAccess;
 
 namespace OPUS.Data.DBTool
 {
