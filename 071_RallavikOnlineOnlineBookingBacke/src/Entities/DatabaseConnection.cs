@@ -28,6 +28,16 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities
             Password = Password
         }.ConnectionString;
 
+        /// <summary>A copy to edit, so the listed entry stays as it was until saved.</summary>
+        public DatabaseConnection Clone()
+        {
+            return new DatabaseConnection
+            {
+                Id = Id, ServerName = ServerName, DatabaseName = DatabaseName, User = User, Password = Password,
+                RegisteredLocally = RegisteredLocally, RegisteredOnline = RegisteredOnline, Opusdatabase = Opusdatabase
+            };
+        }
+
         public bool AllPropertiesValid =>
             !string.IsNullOrWhiteSpace(ServerName) && !string.IsNullOrWhiteSpace(DatabaseName)
             && !string.IsNullOrWhiteSpace(User) && !string.IsNullOrWhiteSpace(Password);

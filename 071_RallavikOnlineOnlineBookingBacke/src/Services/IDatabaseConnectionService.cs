@@ -9,5 +9,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Services
         IEnumerable<DatabaseConnection> GetDatabaseConnections();
         int TestDatabase(DatabaseConnection databaseConnection);
         int SaveDatabaseConnection(DatabaseConnection databaseConnection);
+        int RemoveDatabaseConnection(DatabaseConnection databaseConnection);
+        List<DatabaseConnection> FilterSearchResultsOnLine();
+        void RegisterDataBaseConnectionOnline(DatabaseConnection databaseConnection);
+        void DeleteDataBaseConnectionOnline(DatabaseConnection databaseConnection);
     }
 }
