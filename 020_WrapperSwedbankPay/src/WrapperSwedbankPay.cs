@@ -84,7 +84,7 @@ namespace WrapperSwedbankPay
                           ApplicationName = "Opus Dental",
                           POIID = _config.POIID,
                           SaleCapabilities = (SaleCapabilitiesEnum.SE_Retur | SaleCapabilitiesEnum.SE).ToString(),
-                          SaleTerminalEnvironment = SaleTerminalEnvironment.STE_Servant
+                          SaleTerminalEnvironment = SaleTerminalEnvironment.Attended
                       });
         }
 
@@ -415,7 +415,7 @@ namespace WrapperSwedbankPay
             {
                 // Only an approved debit can be recovered. Any exception while checking it is
                 // swallowed, and the result is then treated as "nothing to recover".
-                if (content.PaymentType == PaymentRequestResultTypes.Debit && content.TransactionResult == TransactionStatusResult.TransactionResults.Success)
+                if (content.PaymentType == PaymentRequestResultTypes.Normal && content.TransactionResult == TransactionStatusResult.TransactionResults.PaymentApproved)
                 {
                     var paymentActorId = 0;
 
