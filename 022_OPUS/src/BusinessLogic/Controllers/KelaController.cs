@@ -479,7 +479,7 @@ namespace OPUS.BusinessLogic.Controllers
 
             var paymentDate = DateTime.Parse(paymentDS.Tables[0].Rows[0]["Dato"].ToString());
 
-            _dsEmployee = Facade.EmployeeManagement.GetEmployeeByEmployeeLicenseID((int)paymentDS.Tables[0].Rows[0]["BID"]);
+            _dsEmployee = BusinessLogic.Facade.EmployeeManagement.GetEmployeeByEmployeeLicenseID((int)paymentDS.Tables[0].Rows[0]["BID"]);
             string personalNumber = patientDS.Tables[0].Rows[0]["DisplayedPersonalNo"].ToString();
             // The payment id is the payment date as ddMMyyyy followed by the employee number
             // padded to four digits, for example "42" becomes "0042".

@@ -86,9 +86,9 @@ namespace OPUS.BusinessLogic.Controllers
                 // Other businesses get a setting but share this instance.
                 if (_terminalInstance == null && (OpusInformation.ActiveBusiness_ActorID == business))
                     _terminalInstance = CreatePayTerminal(business, activeComputerID, payFetcher);
-                // Only an instance still in NotConfigured is opened. An instance left open from an
+                // Only an instance still Closed is opened. An instance left open from an
                 // earlier pass is not reopened.
-                if (_terminalInstance != null && _terminalInstance.State() == PayTerminalState.NotConfigured)
+                if (_terminalInstance != null && _terminalInstance.State() == PayTerminalState.Closed)
                 {
                     // Open returning 0 is followed by checks on the error code and state. Any
                     // other return value goes straight to the configured-terminal warning below.
@@ -106,7 +106,7 @@ namespace OPUS.BusinessLogic.Controllers
 
                         // This warning is also posted when the error-code warning above was
                         // already shown, so one failure can raise two warnings.
-                        if (_terminalInstance.Status() != PayTerminalTypes.Success || _terminalInstance.State() != PayTerminalState.Opened)
+                        if (_terminalInstance.Status() != opusPayTerminalResult.Success || _terminalInstance.State() != PayTerminalState.Opened)
                         {
                             MessageBroker.Instance().PostMessage(
                                 this, new ShowWarningEventArgs("Error opening pay terminal"), MessageQueues.GLOBAL);

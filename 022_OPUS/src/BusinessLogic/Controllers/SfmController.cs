@@ -1,3 +1,4 @@
+using Newtonsoft.Json.Linq;
 using OPUS.BusinessLogic.Entities.SFM;
 using OPUS.BusinessLogic.Entities.SFM.KjAllergyIntolerance;
 using OPUS.BusinessLogic.Entities.SFM.LibList;

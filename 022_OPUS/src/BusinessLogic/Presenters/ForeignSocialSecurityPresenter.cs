@@ -491,11 +491,11 @@ namespace OPUS.BusinessLogic.Presenters
 					// A field not printed on the card gets 0, which means no card number.
 					state.EhicFieldNo = documentType == "EHIC" ? GetEhicFieldNo(field) : 0;
 					// A card number wins over the ValidTo hint, and that hint wins over Optional.
-					// So for EHIC, ValidTo (card field 9) always shows the travel document hint.
+					// So for EHIC, ValidTo (card field 9) always shows the card field hint.
 					state.Hint = state.EhicFieldNo > 0
-						? EeaFieldHint.EhicTravelDocument
+						? EeaFieldHint.EhicField
 						: canUnblock && field == EeaField.ValidTo
-							? EeaFieldHint.IdentifyingDataNeededToSave
+							? EeaFieldHint.S1EndDate
 							: rule == EeaFieldRule.Optional
 								? EeaFieldHint.Optional
 								: EeaFieldHint.None;

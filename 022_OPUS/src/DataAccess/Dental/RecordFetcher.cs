@@ -1244,7 +1244,7 @@ WHERE MA.ActorType = -16 AND HerID = @HerId AND ServiceType_Guid = (SELECT Servi
         {
             DataSetToUse = new DataSet();
 
-            SelectString = "SELECT SeClaimMessageTreatments.SeClaimMessage_ID, Journal.* FROM Journal LEFT JOIN SeClaimMessageTreatments ON Journal.ID = SeClaimMessageTreatments.PreAssessmentPlannedRecord_ID WHERE InsuranceSystem = 200807 AND SeClaimMessage_ID IN (SELECT SeClaimMessageID FROM SeClaimMessage WHERE NOT PreassessmentClaimStatus IS NULL AND PreassessmentClaimStatus <> " + Convert.ToInt32(Main.PreAssessmentClaimStatusType.None).ToString() + " AND Active = 1 AND PatientActor_ID = " + patientID.ToString() + " AND SeClaimMessageID IN (SELECT SEClaimMessage_ID FROM SeClaimMessageTreatments WHERE PreAssessmentPlannedRecord_ID IN (" + recordsID + " )))";
+            SelectString = "SELECT SeClaimMessageTreatments.SeClaimMessage_ID, Journal.* FROM Journal LEFT JOIN SeClaimMessageTreatments ON Journal.ID = SeClaimMessageTreatments.PreAssessmentPlannedRecord_ID WHERE InsuranceSystem = 200807 AND SeClaimMessage_ID IN (SELECT SeClaimMessageID FROM SeClaimMessage WHERE NOT PreassessmentClaimStatus IS NULL AND PreassessmentClaimStatus <> " + Convert.ToInt32(global::OPUS.Main.PreAssessmentClaimStatusType.None).ToString() + " AND Active = 1 AND PatientActor_ID = " + patientID.ToString() + " AND SeClaimMessageID IN (SELECT SEClaimMessage_ID FROM SeClaimMessageTreatments WHERE PreAssessmentPlannedRecord_ID IN (" + recordsID + " )))";
 
             DataSetToUse = new DataSet();
 
@@ -1263,7 +1263,7 @@ WHERE MA.ActorType = -16 AND HerID = @HerId AND ServiceType_Guid = (SELECT Servi
         {
             DataSetToUse = new DataSet();
 
-            SelectString = "SELECT SeClaimMessageTreatments.SeClaimMessage_ID, Journal.* FROM Journal LEFT JOIN SeClaimMessageTreatments ON Journal.ID = SeClaimMessageTreatments.Record_ID WHERE InsuranceSystem = 200807 AND SeClaimMessage_ID IN (SELECT SeClaimMessageID FROM SeClaimMessage WHERE NOT PreassessmentClaimStatus IS NULL AND PreassessmentClaimStatus <> " + Convert.ToInt32(Main.PreAssessmentClaimStatusType.None).ToString() + " AND Active = 1 AND PatientActor_ID = " + patientID.ToString() + " AND SeClaimMessageID IN (SELECT SEClaimMessage_ID FROM SeClaimMessageTreatments WHERE Record_ID IN (" + recordsID + " )))";
+            SelectString = "SELECT SeClaimMessageTreatments.SeClaimMessage_ID, Journal.* FROM Journal LEFT JOIN SeClaimMessageTreatments ON Journal.ID = SeClaimMessageTreatments.Record_ID WHERE InsuranceSystem = 200807 AND SeClaimMessage_ID IN (SELECT SeClaimMessageID FROM SeClaimMessage WHERE NOT PreassessmentClaimStatus IS NULL AND PreassessmentClaimStatus <> " + Convert.ToInt32(global::OPUS.Main.PreAssessmentClaimStatusType.None).ToString() + " AND Active = 1 AND PatientActor_ID = " + patientID.ToString() + " AND SeClaimMessageID IN (SELECT SEClaimMessage_ID FROM SeClaimMessageTreatments WHERE Record_ID IN (" + recordsID + " )))";
 
             DataSetToUse = new DataSet();
 

@@ -1,4 +1,4 @@
-// Written from its caller (Facade.UpdatePermissionUser): writes the changed rows of the
+// Written from its callers (Facade.UpdatePermissionUser, Facade.UpdateActiveUsersPasswordExpiry): writes the changed rows of the
 // "ExternalUser" table of a user data set (table ExternalUser) and removes deleted ones.
 using System.Data;
 using System.Data.SqlClient;
@@ -48,6 +48,20 @@ namespace OPUS.DataAccess.Main
                 SaveData(updatedDataSet, UpdateRowSource.None, UpdateRowSource.None, UpdateRowSource.None);
             }
             return updatedDataSet;
+        }
+
+        /// <summary>
+        /// Sets a new password expiry date, expiryInMonths from now, on the active external users;
+        /// userID -1 means all of them (Facade.UpdateActiveUsersPasswordExpiry).
+        /// </summary>
+        public virtual void UpdateActiveUsersPasswordExpiryToSource(int expiryInMonths, int userID)
+        {
+            SqlCommand command = new SqlCommand(
+                "UPDATE ExternalUser SET ExpiryDate = DATEADD(month, @ExpiryInMonths, GETDATE()) " +
+                "WHERE Active = 1 AND (@ExternalUser_ID = -1 OR ExternalUser_ID = @ExternalUser_ID)");
+            command.Parameters.Add(new SqlParameter("@ExpiryInMonths", SqlDbType.Int) { Value = expiryInMonths });
+            command.Parameters.Add(new SqlParameter("@ExternalUser_ID", SqlDbType.Int) { Value = userID });
+            ExecuteNonQuery(ref command);
         }
     }
 }

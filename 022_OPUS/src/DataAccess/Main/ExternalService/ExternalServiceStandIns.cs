@@ -40,7 +40,7 @@ namespace OPUS.DataAccess.Main.ExternalService
 
     public class OpusXMLSIE { public string SIEType; }
     public class OpusXMLFileInfo { public DateTime createdDate; public DateTime createdTime; public string softwareProduct; public string softwareVersion; }
-    public class OpusXMLCompany { public string id; public string name; }
+    public class OpusXMLCompany { public int id; public string name; }
     public class OpusXMLPerson { public string id; public string name; }
     public class OpusXMLClinic { public string id; }
     public class OpusXMLAccounts { public OpusXMLAccountsAccount[] Account; public string Test; }

@@ -148,7 +148,7 @@ namespace OPUS.DataAccess.Main
         public void AddExternalServicesBellaren(List<int> activeBusinesses)
         {
             // Only businesses that hold the licence are considered.
-            List<int> bellarenBusinesses = GetActiveBusinessesWithLicence(License_BellarenEconomyWebService.GetHashCode(), activeBusinesses);
+            List<int> bellarenBusinesses = GetActiveBusinessesWithLicence(global::OPUS.Main.Entity.BellarenEconomy.GetHashCode(), activeBusinesses);
 
             // With no licensed business, the method returns before the service row is created. So
             // the ExternalService row exists only once at least one active business holds the

@@ -567,7 +567,7 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.Data.Dental
                     seClaimMessageTVR.ClaimAmount = seClaimMessageTVR.CalculateTotAmount();
                     seClaimMessageTVR.Notes = this.Notes;
                     // Convert TVS to Regular!
-                    seClaimMessageTVR.FirstClaimRow["ClaimType"] = (short)global::OPUS.Main.DentalClaimType.Normalsag;
+                    seClaimMessageTVR.FirstClaimRow["ClaimType"] = (short)global::OPUS.Main.SeClaimMessageType.Claim;
                     seClaimMessageTVR.ClinicID = clinicID;
                     seClaimMessageTVR.PreAssessmentReason = this.PreAssessmentReason;
                 }
