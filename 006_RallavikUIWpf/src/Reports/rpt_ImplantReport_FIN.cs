@@ -6,7 +6,6 @@ namespace Rallavik.UI.Wpf.Reports
 	using DataDynamics.ActiveReports.Document;
 	using Rallavik.UI.Wpf.Properties;
 	using OPUS.BusinessLogic.Entities.DynamicPrintouts;
-	using OPUS.BusinessLogic.Enumerations;
 	
 	/// <summary>
 	/// Summary description for rpt_ImplantReport_FIN.
