@@ -1,4 +1,3 @@
-using Rallavik.Service;
 using System;
 using System.Text;
 using System.Data;

@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using Rallavik.Privilix.Commands.PseudoPerson;
 using Newtonsoft.Json;
 
 

@@ -7,11 +7,7 @@ using System.Security.Cryptography;
 using System.Security.Cryptography.X509Certificates;
 using System.Net.Http;
 using System.Net.Http.Headers;
-using Opus.Helpers;
-using Opus.DataAccess;
-using Opus.Messaging.Tasks;
 using Jose;
-using Rallavik.Privilix.Helpers;
 
 namespace Rallavik.Privilix.Commands
 {

@@ -3,15 +3,8 @@ using System.Collections.Generic;
 using System.Linq;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
-using Opus.ServiceModel.Exceptions;
-using Opus.ServiceModel.Configuration;
 using System.ServiceModel;
-using Opus.ServiceModel.Helpers;
-using Rallavik.Service.Helpers;
-using Opus.ServiceModel.Policy;
 using RestSharp;
-using Rallavik.Privilix.Configuration;
-using Opus.ServiceModel.Interfaces;
 
 namespace Rallavik.Privilix.Commands
 {
