@@ -164,12 +164,12 @@ ORDER BY j.Dato
 
             // The configuration lookup runs for every service type. Its Rows[0] read throws if
             // businessLicenceID has no Business row.
-            return ef.WriteSIETransactionFile(connectionString: LoginInfo.ConnectionString, businessLicenceID: businessLicenceID,
+            return ef.WriteSIETransactionFile(connString: LoginInfo.ConnectionString, businessLicenceID: businessLicenceID,
                 financialYearFrom: financialYearFrom, financialYearTo: financialYearTo,
                 useCostCenter: useCostCenter, useFile: useFile, sendOpec: sendOpec, clinicID: clinicID, userName: userName, userSSN: userSSN,
-                externalServiceUrl: externalServiceUrl, externalServiceType: externalServiceType,
-                externalServiceConfiguration: GetExternalServiceConfiguration(externalServiceType, businessLicenceID),
-                warningMessage: ref warningMessage, externalServiceData: externalServiceData);
+                serviceUrl: externalServiceUrl, externalServiceType: externalServiceType,
+                config: GetExternalServiceConfiguration(externalServiceType, businessLicenceID),
+                warningMessage: ref warningMessage, extServiceData: externalServiceData);
         }
 
         /// <summary>
