@@ -15,6 +15,12 @@ namespace OPUS.Main
         MovedClinic = 5,
         MovedQS = 6,
         DeletedBySchedular = 7,
-        ActiveWithHistory = 8
+        ActiveWithHistory = 8,
+        // The names below are read by the booking notification sync (BookingNotificationSyncCollection);
+        // the first commit gives no values for the last three: they are new numbers after the others.
+        CANCELLED = Cancelled,
+        CANCELLED_LATE = 9,
+        CANCELLED_NO_SHOW = 10,
+        CANCELLED_NON_ARRIVAL = 11
     }
 }
