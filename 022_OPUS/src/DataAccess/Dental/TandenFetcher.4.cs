@@ -333,9 +333,9 @@ namespace OPUS.DataAccess.Dental
             // businessID is an int, so concatenating it needs no quoting. A NULL in Handled counts
             // as not handled.
             SelectSQL.Append("WHERE (Handled = 0 OR Handled is null) AND Business_ID = " + businessID.ToString());
-            // Unknown means no filter on ResponseType. Any other value is compared through its
+            // None means no filter on ResponseType. Any other value is compared through its
             // short value.
-            if (responseType != OPUS.Main.FKResoponseType.Unknown)
+            if (responseType != OPUS.Main.FKResoponseType.None)
             {
                 SelectSQL.Append(" AND ResponseType = " + ((short)responseType).ToString());
             }
@@ -413,10 +413,10 @@ namespace OPUS.DataAccess.Dental
         public int GetUnhandledMessagesCount(OPUS.Main.FKResoponseType responseType)
         {
             // This follows the same rule as GetUnhandeledMessagesByBusinessID: NULL Handled counts
-            // as unhandled, and Unknown returns all response types.
+            // as unhandled, and None returns all response types.
             short Response = (short)responseType;
             string strWhere = "WHERE (Handled = 0 OR Handled is null) ";
-            if (responseType != OPUS.Main.FKResoponseType.Unknown)
+            if (responseType != OPUS.Main.FKResoponseType.None)
             {
                 strWhere += "AND ResponseType = " + Response.ToString();
             }

@@ -371,7 +371,7 @@ namespace OPUS.DataAccess.Dental
             upsc.Append("SELECT * FROM SeFKResponseMessage ");
             upsc.Append("WHERE (Handled = 0 OR Handled is null) AND Business_ID = " + businessID.ToString());
             // Undefined means any response type is accepted.
-            if (responseType != FKResoponseType.Undefined)
+            if (responseType != FKResoponseType.None)
             {
                 // The enum is compared by its short value, which must match the stored
                 // ResponseType.
@@ -490,8 +490,8 @@ namespace OPUS.DataAccess.Dental
             short respType = (short)responseType;
             
             string strWhere = "WHERE (Handled = 0 OR Handled is null) ";
-            // Undefined counts unhandled messages of every response type.
-            if (responseType != FKResoponseType.Undefined)
+            // None counts unhandled messages of every response type.
+            if (responseType != FKResoponseType.None)
                 strWhere = strWhere + "AND ResponseType = " + respType.ToString();
 
             this.CmdType = CommandType.Text;
