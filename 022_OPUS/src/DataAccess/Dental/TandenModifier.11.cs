@@ -32,8 +32,8 @@ namespace OPUS.DataAccess.Dental
             insertParams[9] = new System.Data.SqlClient.SqlParameter("@ATBUsageCount", System.Data.SqlDbType.Int, 4, "ATBUsageCount");
             insertParams[10] = new System.Data.SqlClient.SqlParameter("@TeethCount", System.Data.SqlDbType.Int, 4, "TeethCount");
             insertParams[11] = new System.Data.SqlClient.SqlParameter("@UntreatedTeethCount", System.Data.SqlDbType.Int, 4, "UntreatedTeethCount");
-            insertParams[12] = new System.Data.SqlClient.SqlParameter("@Submitted", System.Data.SqlDbType.DateTime, 4, "Submitted");
-            insertParams[13] = new System.Data.SqlClient.SqlParameter("@FKResponse", System.Data.SqlDbType.DateTime, 4, "FKResponse");
+            insertParams[12] = new System.Data.SqlClient.SqlParameter("@Submitted", System.Data.SqlDbType.TinyInt, 4, "Submitted");
+            insertParams[13] = new System.Data.SqlClient.SqlParameter("@FKResponse", System.Data.SqlDbType.TinyInt, 4, "FKResponse");
             insertParams[14] = new System.Data.SqlClient.SqlParameter("@FKResponseMessage", System.Data.SqlDbType.NVarChar, 100, "FKResponseMessage");
             insertParams[15] = new System.Data.SqlClient.SqlParameter("@CreatedDate", System.Data.SqlDbType.SmallDateTime, 4, "CreatedDate");
             insertParams[16] = new System.Data.SqlClient.SqlParameter("@ValidatedDate", System.Data.SqlDbType.SmallDateTime, 4, "ValidatedDate");
@@ -42,7 +42,7 @@ namespace OPUS.DataAccess.Dental
             insertParams[19] = new System.Data.SqlClient.SqlParameter("@ClaimAmount", System.Data.SqlDbType.Float, 9, "ClaimAmount");
             insertParams[20] = new System.Data.SqlClient.SqlParameter("@ClaimAmountResult", System.Data.SqlDbType.Float, 9, "ClaimAmountResult");
             insertParams[21] = new System.Data.SqlClient.SqlParameter("@OpusClaimAmountResult", System.Data.SqlDbType.Float, 9, "OpusClaimAmountResult");
-            insertParams[22] = new System.Data.SqlClient.SqlParameter("@PreAssessmentClaimStatus", System.Data.SqlDbType.DateTime, 4, "PreAssessmentClaimStatus");
+            insertParams[22] = new System.Data.SqlClient.SqlParameter("@PreAssessmentClaimStatus", System.Data.SqlDbType.TinyInt, 4, "PreAssessmentClaimStatus");
             insertParams[23] = new System.Data.SqlClient.SqlParameter("@Treated", System.Data.SqlDbType.SmallInt, 4, "Treated");
             insertParams[24] = new System.Data.SqlClient.SqlParameter("@Notes", System.Data.SqlDbType.NVarChar, 500, "Notes");
             insertParams[25] = new System.Data.SqlClient.SqlParameter("@LateReason", System.Data.SqlDbType.NVarChar, 500, "LateReason");
@@ -68,8 +68,8 @@ namespace OPUS.DataAccess.Dental
             updateParams[9] = new System.Data.SqlClient.SqlParameter("@ATBUsageCount", System.Data.SqlDbType.Int, 4, "ATBUsageCount");
             updateParams[10] = new System.Data.SqlClient.SqlParameter("@TeethCount", System.Data.SqlDbType.Int, 4, "TeethCount");
             updateParams[11] = new System.Data.SqlClient.SqlParameter("@UntreatedTeethCount", System.Data.SqlDbType.Int, 4, "UntreatedTeethCount");
-            updateParams[12] = new System.Data.SqlClient.SqlParameter("@Submitted", System.Data.SqlDbType.DateTime, 4, "Submitted");
-            updateParams[13] = new System.Data.SqlClient.SqlParameter("@FKResponse", System.Data.SqlDbType.DateTime, 4, "FKResponse");
+            updateParams[12] = new System.Data.SqlClient.SqlParameter("@Submitted", System.Data.SqlDbType.TinyInt, 4, "Submitted");
+            updateParams[13] = new System.Data.SqlClient.SqlParameter("@FKResponse", System.Data.SqlDbType.TinyInt, 4, "FKResponse");
             updateParams[14] = new System.Data.SqlClient.SqlParameter("@FKResponseMessage", System.Data.SqlDbType.NVarChar, 100, "FKResponseMessage");
             updateParams[15] = new System.Data.SqlClient.SqlParameter("@CreatedDate", System.Data.SqlDbType.SmallDateTime, 4, "CreatedDate");
             updateParams[16] = new System.Data.SqlClient.SqlParameter("@ValidatedDate", System.Data.SqlDbType.SmallDateTime, 4, "ValidatedDate");
@@ -77,7 +77,7 @@ namespace OPUS.DataAccess.Dental
             updateParams[18] = new System.Data.SqlClient.SqlParameter("@SubmittedDate", System.Data.SqlDbType.SmallDateTime, 4, "SubmittedDate");
             updateParams[19] = new System.Data.SqlClient.SqlParameter("@ClaimAmount", System.Data.SqlDbType.Float, 9, "ClaimAmount");
             updateParams[20] = new System.Data.SqlClient.SqlParameter("@ClaimAmountResult", System.Data.SqlDbType.Float, 9, "ClaimAmountResult");
-            updateParams[21] = new System.Data.SqlClient.SqlParameter("@PreAssessmentClaimStatus", System.Data.SqlDbType.DateTime, 4, "PreAssessmentClaimStatus");
+            updateParams[21] = new System.Data.SqlClient.SqlParameter("@PreAssessmentClaimStatus", System.Data.SqlDbType.TinyInt, 4, "PreAssessmentClaimStatus");
             updateParams[22] = new System.Data.SqlClient.SqlParameter("@Treated", System.Data.SqlDbType.SmallInt, 4, "Treated");
             updateParams[23] = new System.Data.SqlClient.SqlParameter("@Notes", System.Data.SqlDbType.NVarChar, 500, "Notes");
             updateParams[24] = new System.Data.SqlClient.SqlParameter("@LateReason", System.Data.SqlDbType.NVarChar, 500, "LateReason");
@@ -152,8 +152,8 @@ namespace OPUS.DataAccess.Dental
             insertParams[1] = new System.Data.SqlClient.SqlParameter("@SeDentalCareContract_ID", System.Data.SqlDbType.Int, 4, "SeDentalCareContract_ID");
             insertParams[2] = new System.Data.SqlClient.SqlParameter("@CreatedDate", System.Data.SqlDbType.SmallDateTime, 4, "CreatedDate");
             insertParams[3] = new System.Data.SqlClient.SqlParameter("@SubmitDate", System.Data.SqlDbType.SmallDateTime, 4, "SubmitDate");
-            insertParams[4] = new System.Data.SqlClient.SqlParameter("@ReceivedStatus", System.Data.SqlDbType.DateTime, 4, "ReceivedStatus");
-            insertParams[5] = new System.Data.SqlClient.SqlParameter("@ReceivedDate", System.Data.SqlDbType.Int, 4, "ReceivedDate");
+            insertParams[4] = new System.Data.SqlClient.SqlParameter("@ReceivedStatus", System.Data.SqlDbType.TinyInt, 4, "ReceivedStatus");
+            insertParams[5] = new System.Data.SqlClient.SqlParameter("@ReceivedDate", System.Data.SqlDbType.SmallDateTime, 4, "ReceivedDate");
             insertParams[6] = new System.Data.SqlClient.SqlParameter("@ResponseMessage", System.Data.SqlDbType.NVarChar, 100, "ResponseMessage");
             insertParams[7] = new System.Data.SqlClient.SqlParameter("@ATBDemand", System.Data.SqlDbType.Float, 9, "ATBDemand");
             insertParams[8] = new System.Data.SqlClient.SqlParameter("@ATBDemandAmount", System.Data.SqlDbType.Float, 9, "ATBDemandAmount");
@@ -172,8 +172,8 @@ namespace OPUS.DataAccess.Dental
             updateParams[1] = new System.Data.SqlClient.SqlParameter("@SeDentalCareContract_ID", System.Data.SqlDbType.Int, 4, "SeDentalCareContract_ID");
             updateParams[2] = new System.Data.SqlClient.SqlParameter("@CreatedDate", System.Data.SqlDbType.SmallDateTime, 4, "CreatedDate");
             updateParams[3] = new System.Data.SqlClient.SqlParameter("@SubmitDate", System.Data.SqlDbType.SmallDateTime, 4, "SubmitDate");
-            updateParams[4] = new System.Data.SqlClient.SqlParameter("@ReceivedStatus", System.Data.SqlDbType.DateTime, 4, "ReceivedStatus");
-            updateParams[5] = new System.Data.SqlClient.SqlParameter("@ReceivedDate", System.Data.SqlDbType.Int, 4, "ReceivedDate");
+            updateParams[4] = new System.Data.SqlClient.SqlParameter("@ReceivedStatus", System.Data.SqlDbType.TinyInt, 4, "ReceivedStatus");
+            updateParams[5] = new System.Data.SqlClient.SqlParameter("@ReceivedDate", System.Data.SqlDbType.SmallDateTime, 4, "ReceivedDate");
             updateParams[6] = new System.Data.SqlClient.SqlParameter("@ResponseMessage", System.Data.SqlDbType.NVarChar, 100, "ResponseMessage");
             updateParams[7] = new System.Data.SqlClient.SqlParameter("@ATBDemand", System.Data.SqlDbType.Float, 9, "ATBDemand");
             updateParams[8] = new System.Data.SqlClient.SqlParameter("@ATBDemandAmount", System.Data.SqlDbType.Float, 9, "ATBDemandAmount");
