@@ -256,8 +256,8 @@ namespace OPUS.DataAccess.Dental
             // cannot inject text.
             buf.Append("WHERE (Handled = 0 OR Handled is null) AND Business_ID = " + businessID.ToString());
 
-            // FKResoponseType.Unknown means any response type.
-            if (responseType != FKResoponseType.Unknown)
+            // FKResoponseType.None means any response type.
+            if (responseType != FKResoponseType.None)
             {
                 buf.Append(" AND ResponseType = " + ((short)responseType).ToString());
             }
@@ -393,7 +393,7 @@ namespace OPUS.DataAccess.Dental
             short filter = (short)responseType;
 
             string statement = "WHERE (Handled = 0 OR Handled is null) ";
-            if (responseType != FKResoponseType.Unknown)
+            if (responseType != FKResoponseType.None)
             {
                 statement = statement + "AND ResponseType = " + filter.ToString();
             }

@@ -168,7 +168,7 @@ namespace OPUS.DataAccess.Dental
             insertParams[2] = new SqlParameter("@CreatedDate",				SqlDbType.SmallDateTime,			4,		"CreatedDate");
 			insertParams[3] = new SqlParameter("@SubmitDate",				SqlDbType.SmallDateTime,			4,		"SubmitDate");
 			insertParams[4] = new SqlParameter("@ReceivedStatus",			SqlDbType.TinyInt,		4,		"ReceivedStatus");
-            insertParams[5] = new SqlParameter("@ReceivedDate",				SqlDbType.Int,			4,		"ReceivedDate");
+            insertParams[5] = new SqlParameter("@ReceivedDate",				SqlDbType.SmallDateTime,			4,		"ReceivedDate");
 			insertParams[6] = new SqlParameter("@ResponseMessage",			SqlDbType.VarChar,			100,	"ResponseMessage");
 			insertParams[7] = new SqlParameter("@ATBDemand",				SqlDbType.Decimal,      9,      "ATBDemand");
 			insertParams[8] = new SqlParameter("@ATBDemandAmount",				SqlDbType.Decimal,      9,      "ATBDemandAmount");
@@ -187,7 +187,7 @@ namespace OPUS.DataAccess.Dental
             updateParams[2] = new SqlParameter("@CreatedDate", SqlDbType.SmallDateTime, 4, "CreatedDate");
 			updateParams[3] = new SqlParameter("@SubmitDate", SqlDbType.SmallDateTime, 4, "SubmitDate");
 			updateParams[4] = new SqlParameter("@ReceivedStatus", SqlDbType.TinyInt, 4, "ReceivedStatus");
-            updateParams[5] = new SqlParameter("@ReceivedDate", SqlDbType.Int, 4, "ReceivedDate");
+            updateParams[5] = new SqlParameter("@ReceivedDate", SqlDbType.SmallDateTime, 4, "ReceivedDate");
 			updateParams[6] = new SqlParameter("@ResponseMessage", SqlDbType.VarChar, 100, "ResponseMessage");
 			updateParams[7] = new SqlParameter("@ATBDemand", SqlDbType.Decimal, 9, "ATBDemand");
 			updateParams[8] = new SqlParameter("@ATBDemandAmount", SqlDbType.Decimal, 9, "ATBDemandAmount");
