@@ -9,7 +9,7 @@ using OPUS.Main;
 
 namespace OPUS.DataAccess.Dental
 {
-	public partial class TandenFacade : OPUS.DataAccess.Dental.Base
+	public partial class TandenFacade : Base
 	{
 
 		#region dentalcare database
