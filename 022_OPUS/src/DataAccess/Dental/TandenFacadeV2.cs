@@ -521,7 +521,6 @@ namespace OPUS.DataAccess.Dental
 
         private static readonly object _locker_V3 = new object();
         private static readonly object _locker_V4 = new object();
-        private static readonly object _locker = new object();
         private static readonly object LockerV5 = new object();
         private static readonly object LockerV6 = new object();
     }
