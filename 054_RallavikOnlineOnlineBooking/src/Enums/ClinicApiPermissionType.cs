@@ -17,6 +17,8 @@ namespace Rallavik.Online.OnlineBooking.Enums
         InvoicesGet,
         InvoicesGetUnexported,
         NTHF_Registration,
-        RegisterSettlements
+        RegisterSettlements,
+        BookingsApi,
+        OptinApi
     }
 }

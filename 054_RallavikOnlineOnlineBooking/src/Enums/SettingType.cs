@@ -9,6 +9,11 @@ namespace Rallavik.Online.OnlineBooking.Enums
 		/// Numbers are setting ids and must match rows in the settings table.
 		/// </summary>
 		OptinStartupDate = 417,
-		OptinInvoiceDateInUse = 418
+		OptinInvoiceDateInUse = 418,
+		/// <summary>
+		/// Opt-in display settings the clinic permission repository defaults; their ids are not in the first commit.
+		/// </summary>
+		ShowWaitingList = 419,
+		ShowOnlyIntakeForm = 420
 	}
 }

@@ -7,6 +7,7 @@ namespace Rallavik.Online.OnlineBooking.Enums
         /// </summary>
         Missing,
         Normal,
-        HasTreatment
+        HasTreatment,
+        Treated
     }
 }

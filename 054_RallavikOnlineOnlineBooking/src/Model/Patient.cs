@@ -22,8 +22,8 @@ namespace Rallavik.Online.OnlineBooking.Model
         [DataMember(Order = 9)] public string MobilePhoneNumber { get; set; }
         [DataMember(Order = 10)] public string HomePhoneNumber { get; set; }
         [DataMember(Order = 11)] public string WorkPhoneNumber { get; set; }
-        [DataMember(Order = 12)] public bool ConsentToMarketing { get; set; }
-        [DataMember(Order = 13)] public string CustomerNumber { get; set; }
+        [DataMember(Order = 12)] public bool? ConsentToMarketing { get; set; }
+        [DataMember(Order = 13)] public int? CustomerNumber { get; set; }
         [DataMember(Order = 14)] public string MunicipalityCode { get; set; }
         [DataMember(Order = 15)] public int? ResponsibleClinicId { get; set; }
         [DataMember(Order = 16)] public int? ResponsibleClinicianId { get; set; }

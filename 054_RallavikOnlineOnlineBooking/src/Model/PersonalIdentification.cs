@@ -42,10 +42,15 @@ namespace Rallavik.Online.OnlineBooking.Model
         /// The number written as the current culture's country writes it (the form that
         /// ParseUsingCurrentThreadCulture reads).
         /// </summary>
-        public string ToIdFormattedString()
+        public string ToIdFormattedString() => ToString(CultureInfo.CurrentCulture.Name);
+
+        /// <summary>
+        /// The number written as the given culture's country writes it (the form Parse reads).
+        /// </summary>
+        public string ToString(string cultureName)
         {
             var extra = ExtraDigits ?? string.Empty;
-            switch (CultureInfo.CurrentCulture.Name.ToLowerInvariant())
+            switch ((cultureName ?? string.Empty).ToLowerInvariant())
             {
                 case "fi-fi":
                 case "sv-fi":

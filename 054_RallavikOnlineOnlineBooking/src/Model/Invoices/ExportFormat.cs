@@ -10,6 +10,7 @@ namespace Rallavik.Online.OnlineBooking.Model.Invoices
         OpusDefault,
         InkassoDirekt,
         CrediCare,
-        Colloseum
+        Colloseum,
+        XML
     }
 }

@@ -14,5 +14,8 @@ namespace Rallavik.Online.OnlineBooking.Model.Invoices
         SentToCollection = 3,
         Exported = 4,
         Mixed = 5, // means that some of the payments for a specific invoice is handled by Collecting Agency and some of them may be handled on the clinic
+        ManuallyPaid = 6,
+        Paid = 7,
+        AutoGiroCancelled = 8,
     }
 }

@@ -152,12 +152,12 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
             if (bookingTimeSlot.TreatmentID > 0)
             {
                 GetAvailableTimesCriteria criteria = new GetAvailableTimesCriteria(
-                    dbId: bookingTimeSlot.RallavikDatabaseID,
-                    fromDate: bookingTimeSlot.Start,
-                    toDate: bookingTimeSlot.End,
+                    databaseId: bookingTimeSlot.RallavikDatabaseID,
+                    startDate: bookingTimeSlot.Start,
+                    endDate: bookingTimeSlot.End,
                     clinicId: bookingTimeSlot.ClinicID,
-                    employeeIds: bookingTimeSlot.ClinicianID,
-                    bookingModelIds: bookingTimeSlot.TreatmentID);
+                    clinicianId: bookingTimeSlot.ClinicianID,
+                    treatmentIds: new[] { bookingTimeSlot.TreatmentID });
 
                 List<AvailableTimeslotBatch> availableTimes = appointmentBookService.GetAvailableTimes(criteria);
 
@@ -199,11 +199,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
             else
             {
                 GetAvailableTimesCriteria criteria = new GetAvailableTimesCriteria(
-                    dbId: bookingTimeSlot.RallavikDatabaseID,
-                    fromDate: bookingTimeSlot.Start,
-                    toDate: bookingTimeSlot.End,
+                    databaseId: bookingTimeSlot.RallavikDatabaseID,
+                    startDate: bookingTimeSlot.Start,
+                    endDate: bookingTimeSlot.End,
                     clinicId: bookingTimeSlot.ClinicID,
-                    employeeIds: bookingTimeSlot.ClinicianID);
+                    clinicianId: bookingTimeSlot.ClinicianID);
 
                 IEnumerable<AvailableTimeslotBatch> availableTimes = appointmentBookService.GetAvailableTimes(criteria);
                 IEnumerable<AvailableTimeslotBatch> anyTreatmentReschedule = availableTimes.Where(time => time.Treatments.Any(treatment => treatment.AllowAllReschedule));
@@ -809,13 +809,13 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
                     int auditId = auditDAC.GetAuditUserID();
 
                     history.BookingCanceled(
-                        fromBookingId: originalBookingID,
-                        toBookingId: bookingID,
-                        isCancelation: true,
-                        reschedulerId: auditId,
-                        historyType: BookingHistoryType.CanceledPatient,
-                        comment: "Cancelled through the online timebook.",
-                        reschedulerIdentity: cancellerIdentity.ToString(CurrentCulture));
+                        originalBookingID: originalBookingID,
+                        oldBookingID: bookingID,
+                        requestedByPatient: true,
+                        deletingUserId: auditId,
+                        bookingHistoryType: BookingHistoryType.CanceledPatient,
+                        cancellationReason: "Cancelled through the online timebook.",
+                        cancelledBy: cancellerIdentity.ToString(CurrentCulture));
 
                     // A ghost copy of the booking is saved before the row is flagged as cancelled.
                     var ghostBooking = new GhostBookingDAC(this.ConnectionString);

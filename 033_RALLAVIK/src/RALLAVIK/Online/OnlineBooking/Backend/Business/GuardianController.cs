@@ -31,7 +31,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
             }
         }
 
-        internal Guardian GetGuardian(PersonalIdentification guardianPersonalNumber)
+        public Guardian GetGuardian(PersonalIdentification guardianPersonalNumber)
         {
             using (var connection = new SqlConnection(ConnectionString.ToString()))
             using (var dbContext = new DbContext(connection))
@@ -44,7 +44,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
             }
         }
 
-        internal IEnumerable<BookingDrabevik> GetGuardianBookings(PersonalIdentification guardianSSN, Enums.BookingSelectionModeEnum selectionMode)
+        public IEnumerable<BookingDrabevik> GetGuardianBookings(PersonalIdentification guardianSSN, Enums.BookingSelectionModeEnum selectionMode)
         {
             var bookingController = new BookingControllerDrabevik(ConnectionString);
 

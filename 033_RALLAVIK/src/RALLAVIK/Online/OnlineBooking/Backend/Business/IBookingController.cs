@@ -39,5 +39,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
         Booking[] GetBookingByPatientNO(OnlineBooking.Model.Patient patient, BookingSelectionModeEnum selectionMode);
         void MarkPatientAsArrived(PersonalIdentification personalNumber, int clinicId);
         IEnumerable<PatientBooking> GetPatientsActiveBookings(DateTime fromDate, DateTime toDate);
+        Booking CreateBooking(TimeSlot timeSlot, OnlineBooking.Model.Patient patient, bool secureLogin, string message = "", bool isNorway = false, bool createCustomerNumber = false);
+        Booking ModifyBooking(int bookingID, TimeSlot newTimeSlot, PersonalIdentification rescheduledBy, string message = "", bool registerInJournal = false, int hoursBeforeCurrentLimit = 0, bool allowAllReschedule = false);
     }
 }

@@ -13,5 +13,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
     /// </summary>
     public interface IGuardianController
     {
+        Guardian GetGuardian(PersonalIdentification guardianPersonalNumber);
+        IEnumerable<BookingDrabevik> GetGuardianBookings(PersonalIdentification guardianSSN, Enums.BookingSelectionModeEnum selectionMode);
     }
 }

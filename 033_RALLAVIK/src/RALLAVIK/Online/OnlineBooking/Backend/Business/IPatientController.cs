@@ -34,5 +34,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
         void UpdatePatientNoTransaction(Patient patient);
         void UpdatePatientRegistryCard(Patient patient);
         Patient GetPatient(Patient patient);
+        Patient[] GetPatientChildren(PersonalIdentification identification);
+        Patient CreatePatient(int clinicID, int clinicianID, Patient patient, bool createCustomerNumber = false);
+        IEnumerable<Patient> GetGuardianPatients(PersonalIdentification personalNo);
+        bool SetGuardianAccess(PersonalIdentification guardianSSN, PersonalIdentification patientSSN, bool hasAccess);
     }
 }

@@ -19,5 +19,6 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
     /// </summary>
     public interface IPaymentController
     {
+        void CreatePayment(Booking booking, double amount);
     }
 }

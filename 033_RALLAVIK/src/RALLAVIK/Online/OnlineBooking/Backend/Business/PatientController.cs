@@ -81,7 +81,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
         }
 
 
-        internal Patient[] GetPatientChildren(PersonalIdentification identification)
+        public Patient[] GetPatientChildren(PersonalIdentification identification)
         {
             return GetPatientDAC().GetPatientChildren(identification);
         }
@@ -186,7 +186,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
         #region Dapper
 
 
-        internal IEnumerable<Patient> GetGuardianPatients(PersonalIdentification personalNo)
+        public IEnumerable<Patient> GetGuardianPatients(PersonalIdentification personalNo)
         {
             using (var conn = new SqlConnection(ConnectionString.ToString()))
             using (var context = new DbContext(conn))
@@ -200,7 +200,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
         /// Returns true without writing anything when the guardian already has the requested
         /// access; throws when the pair does not exist.
         /// </summary>
-        internal bool SetGuardianAccess(PersonalIdentification guardianSSN, PersonalIdentification patientSSN, bool hasAccess)
+        public bool SetGuardianAccess(PersonalIdentification guardianSSN, PersonalIdentification patientSSN, bool hasAccess)
         {
             // The culture is read before the connection opens and is passed on to
             // UpdatePatientSms.

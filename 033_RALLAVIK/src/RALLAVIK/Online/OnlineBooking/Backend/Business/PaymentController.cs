@@ -39,7 +39,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Business
             }
         }
 
-        internal void CreatePayment(Booking booking, double amount)
+        public void CreatePayment(Booking booking, double amount)
         {
             if (booking == null)
                 throw new ArgumentNullException("booking");

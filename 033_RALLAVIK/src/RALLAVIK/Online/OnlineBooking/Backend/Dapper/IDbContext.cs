@@ -9,7 +9,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper
     /// Raw Dapper access that goes through one shared connection and an optional current
     /// transaction.
     /// </summary>
-    public interface IDbContext
+    public interface IDbContext : IDisposable
     {
         /// <summary>
         /// Starts a unit of work whose transaction later calls on this context take part in; read

@@ -58,6 +58,22 @@ SELECT SMSTextID, Text, Type, SendHoursBeforeAppmt, RequiresReply, Sender
                 new List<SqlParameter> { new SqlParameter("@bookingId", bookingId), new SqlParameter("@smsId", smsId) });
         }
 
+        /// <summary>
+        /// Deletes the reminders linked to the booking and their links, as the desktop program does;
+        /// with doNotDeleteSentOrAnsweredSMS set, messages with status 2 or 4 and their links stay.
+        /// </summary>
+        public void DeleteSmsByBookingID(int bookingId, bool doNotDeleteSentOrAnsweredSMS)
+        {
+            ExecuteNonQuery(@"
+DECLARE @smsToRemove TABLE(id int)
+INSERT INTO @smsToRemove
+SELECT SMSID FROM SMS JOIN lnkBookingSMS ON SMS_ID = SMSID
+ WHERE Booking_ID = @bookingId AND (@keepSent = 0 OR (Status <> 2 AND Status <> 4))
+DELETE FROM lnkBookingSMS WHERE SMS_ID IN (SELECT id FROM @smsToRemove)
+DELETE FROM SMS WHERE SMSID IN (SELECT id FROM @smsToRemove)",
+                new List<SqlParameter> { new SqlParameter("@bookingId", bookingId), new SqlParameter("@keepSent", doNotDeleteSentOrAnsweredSMS) });
+        }
+
         /// <summary>The checksum over the row's columns, as the desktop program computes it.</summary>
         public int GetCheckSum(int smsId)
         {

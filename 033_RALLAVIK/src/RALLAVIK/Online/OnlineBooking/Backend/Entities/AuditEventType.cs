@@ -15,6 +15,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Entities
         ConsentToInsuranceRegistration = 4111,
         JournalAccessApproved = 4112,
         JournalAccessRevoked = 4113,
+        /// <summary>
+        /// Names the consent lookup (EventID IN (4111, 4112, 4113)) uses for the consent codes.
+        /// </summary>
+        JournalAccessDenied = JournalAccessRevoked,
+        BookingAccessApproved = ConsentToInsuranceRegistration,
         AccessPatientHealthDeclaration = 2020,
         NewHealthDeclaration = 2021,
         UpdateHealthDeclaration = 2022,

@@ -10,6 +10,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Entities
         Health = 2,
         Record = 3,
         SMS = 4,
+        Notification = SMS,
         Chat = 6
     }
 }

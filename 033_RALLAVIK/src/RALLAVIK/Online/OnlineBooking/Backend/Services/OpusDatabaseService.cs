@@ -116,7 +116,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Services
 
         public byte[] GetLicenseData() {
             var settingsController = new SettingsController(_connectionString);
-            GeneralSettings generalSettings = settingsController.GetGeneralSettings();
+            DatabaseInformation generalSettings = settingsController.GetGeneralSettings();
             // Returns the license bytes as stored in the general settings, without any parsing or
             // checks.
             return generalSettings.License;

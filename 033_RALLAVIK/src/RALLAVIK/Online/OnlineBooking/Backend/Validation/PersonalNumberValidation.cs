@@ -11,7 +11,7 @@ namespace Rallavik.Online.OnlineBooking.Validation
     /// GetSex returns a PersonalNumberValidationResult cast to int; each country decides which
     /// parity means which sex.
     /// </summary>
-    public abstract class PersonalNumberValidation
+    public abstract class PersonalNumberValidation : IPersonalNumberValidator
     {
         /// <summary>
         /// 0 = invalid, 1 = male, 2 = female

@@ -99,6 +99,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
             Register<IAppointmentBookRepository, AppointmentBookRepository>();
             
             Register<IArrivalRegistrationRepository,ArrivalRegistrationRepository>();
+
+            Register<IPayExSmsRepository, PayExSmsRepository>();
         }
         /// <summary>
         /// A later registration for the same contract replaces the earlier one rather than throwing
@@ -324,6 +326,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Dapper.Repositories
         public static IAppointmentBookRepository CreateAppointmentBookRepository(IDbContext context)
         {
             return CreateInstance<IAppointmentBookRepository>(context);
+        }
+
+        internal static IPayExSmsRepository CreatePayExSmsRepository(IDbContext context)
+        {
+            return CreateInstance<IPayExSmsRepository>(context);
         }
     }
 }
