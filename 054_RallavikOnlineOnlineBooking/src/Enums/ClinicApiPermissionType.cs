@@ -19,6 +19,7 @@ namespace Rallavik.Online.OnlineBooking.Enums
         NTHF_Registration,
         RegisterSettlements,
         BookingsApi,
-        OptinApi
+        OptinApi,
+        OnlineBooking
     }
 }

@@ -10,6 +10,12 @@ namespace Rallavik.Online.OnlineBooking.Model
     [DataContract]
     public class Treatment : IEquatable<Treatment>
     {
+        /// <summary>
+        /// Booking categories whose bookings HelseNorge gets as priority appointments (BookingType).
+        /// Their GUIDs are not in the first commit, so none is listed and every booking goes as regular.
+        /// </summary>
+        public static readonly Guid[] PriorityTreatmentCodes = Array.Empty<Guid>();
+
         public Treatment()
         {
         }

@@ -7,7 +7,14 @@ namespace Rallavik.Online.OnlineBooking.Backend
             Configuration,
             Server,
             DataSynchronization,
-            Service
+            Service,
+            /// <summary>
+            /// Names the backend service reports its start stages under: the main start, the data
+            /// synchronization and the listening port (the server).
+            /// </summary>
+            Main = Service,
+            Sync = DataSynchronization,
+            Port = Server
         }
 
         public enum StatusType

@@ -9,5 +9,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Entities
         HelseNorgeIntegration,
         InvoiceExportV2,
         OptinStartUpDate,
+        /// <summary>
+        /// The name the HelseNorge job checks the HelseNorge support under.
+        /// </summary>
+        HelseNorgeSchemaV11 = HelseNorgeIntegration,
     }
 }

@@ -4,7 +4,6 @@ using Rallavik.Online.Infrastructure.Caching;
 using Rallavik.Online.Infrastructure.Exceptions;
 using Rallavik.Online.Infrastructure.Logging;
 using Rallavik.Online.OnlineBooking.Backend.Handlers;
-using Rallavik.Online.OnlineBooking.Backend.ISP;
 using Rallavik.Online.OnlineBooking.Backend.Services;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.ServiceContracts;
@@ -18,7 +17,6 @@ using System.ServiceProcess;
 using System.Diagnostics;
 using System.Threading;
 using System.Threading.Tasks;
-using BELSAVEL.DesktopApplication.Extensions;
 using Rallavik.Online.OnlineBooking.Backend.Azure;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Service
@@ -320,7 +318,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Service
                 // time.
                 heartbeatBoxes = _configHandler.ServiceConfiguration.Databases.Cast<DatabaseConfiguration>().Where(db => db.RegisteredOnline).Select(x => x.Id).ToList();
 
-                var heartbeatResult = _accountService.PingHeartbeat(heartbeatBoxes, _subdomain.Name);
+                _accountService.PingHeartbeat(heartbeatBoxes, _subdomain.Name);
 
                 // A success after failures logs the outage and clears both counters. A success
                 // with no recorded failure logs nothing.

@@ -1,4 +1,3 @@
-using Rallavik.Online.Infrastructure.ConsoleHelpers;
 using Rallavik.Online.Infrastructure.Logging;
 using Rallavik.Online.OnlineBooking.Backend.Helpers;
 using System.Configuration.Install;

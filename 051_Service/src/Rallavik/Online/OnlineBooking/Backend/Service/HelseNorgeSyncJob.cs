@@ -1,7 +1,6 @@
 using System;
 using Rallavik.Online.OnlineBooking.Backend.Services;
 using Rallavik.Online.OnlineBooking.Backend.ServiceProxies;
-using Rallavik.Online.OnlineBooking.Backend.Database;
 using System.Threading.Tasks;
 using Quartz;
 using Hl7.Fhir.Rest;
