@@ -84,7 +84,8 @@ SELECT B.ID AS Id, ISNULL(B.No, 0) AS Number, B.PID AS CustomerId, ISNULL(ba.Act
         /// <summary>
         /// The clinic's unexported invoices in the criteria's due and creation ranges, up to the
         /// highest status, created on or after the opt-in start date when one is set; the ids read
-        /// "invoice-database" and "clinic-database".
+        /// "invoice-database" and "clinic-database". The customers of Rallavik's own database are its
+        /// customers (RallavikCustomer), elsewhere a patient or a company.
         /// </summary>
         public List<InvoiceOnlineReference> GetExportableInvoicesForClinic(InvoiceExportListCriteria criteria, IEnumerable<ClinicSetting> invoiceExportSettings, bool isInternalDatabase)
         {
@@ -107,12 +108,11 @@ SELECT B.ID AS Id, ISNULL(B.No, 0) AS Number, B.PID AS CustomerId, ISNULL(ba.Act
                 });
 
             return Filter(rows, criteria.SubscriptionFilter)
-                .Where(row => isInternalDatabase ? !row.IsPatient : true)
                 .Select(row => new InvoiceOnlineReference
                 {
                     InvoiceId = row.Id + "-" + row.DatabaseId,
                     ClinicId = row.BusinessId + "-" + row.DatabaseId,
-                    CustomerDebitorType = row.IsPatient ? "Patient" : "Company"
+                    CustomerDebitorType = isInternalDatabase ? "RallavikCustomer" : row.IsPatient ? "Patient" : "Company"
                 }).ToList();
         }
 
