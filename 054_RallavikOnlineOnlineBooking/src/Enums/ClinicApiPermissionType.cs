@@ -17,6 +17,9 @@ namespace Rallavik.Online.OnlineBooking.Enums
         InvoicesGet,
         InvoicesGetUnexported,
         NTHF_Registration,
-        RegisterSettlements
+        RegisterSettlements,
+        BookingsApi,
+        OptinApi,
+        OnlineBooking
     }
 }
