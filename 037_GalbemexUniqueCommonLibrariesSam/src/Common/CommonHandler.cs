@@ -140,6 +140,13 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return MessageCode.Instance.GetCS(code, V);
         }
 
+        protected virtual MO GetMO(decimal? V, string U)
+        {
+            if (V == null)
+                return null;
+            return new MO { __V = V.Value, __VSpecified = true, __U = U };
+        }
+
         #endregion
 
         #region ICommonHandler

@@ -62,9 +62,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return date;
         }
 
-        public static double? GetMOValue(MO mo)
+        public static decimal? GetMOValue(MO mo)
         {
-            return mo == null || !mo.__VSpecified ? (double?)null : mo.__V;
+            return mo == null || !mo.__VSpecified ? (decimal?)null : mo.__V;
         }
 
         public static string GetMOUnit(MO mo)

@@ -76,6 +76,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             get { return MessageVersion.v10; }
         }
 
+        public void Validate()
+        {
+            SerializeMessage(true);
+        }
+
         protected override Object RootNode
         {
             get { return _personer; }

@@ -166,6 +166,11 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             get { return MessageVersion.v10; }
         }
 
+        public void Validate()
+        {
+            SerializeMessage(true);
+        }
+
         #endregion ICommonMessage Implementation
         #region Common Handler Implementation
 

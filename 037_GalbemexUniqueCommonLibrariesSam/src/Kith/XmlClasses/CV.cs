@@ -49,8 +49,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 	[Serializable, XmlType(TypeName = "MO", Namespace = "http://www.kith.no/xmlstds")]
 	public class MO
 	{
-		[XmlAttribute(AttributeName = "V", Form = System.Xml.Schema.XmlSchemaForm.Unqualified, DataType = "double"), EditorBrowsable(EditorBrowsableState.Advanced)]
-		public double __V;
+		// An amount: VederlagstrekkHandler writes and reads it as decimal.
+		[XmlAttribute(AttributeName = "V", Form = System.Xml.Schema.XmlSchemaForm.Unqualified, DataType = "decimal"), EditorBrowsable(EditorBrowsableState.Advanced)]
+		public decimal __V;
 
 		[XmlIgnore, EditorBrowsable(EditorBrowsableState.Advanced)]
 		public bool __VSpecified;
