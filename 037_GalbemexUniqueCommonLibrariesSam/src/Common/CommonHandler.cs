@@ -140,6 +140,16 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return MessageCode.Instance.GetCS(code, V);
         }
 
+        /// <summary>
+        /// A quantity V in unit U; code names the code list the unit is taken from.
+        /// </summary>
+        protected virtual PQ GetPQ(string V, MessageCode.KithCode code, string U)
+        {
+            if (V == null)
+                return null;
+            return new PQ { __V = V, __VSpecified = true, __U = U };
+        }
+
         protected virtual MO GetMO(decimal? V, string U)
         {
             if (V == null)

@@ -72,10 +72,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return mo == null ? null : mo.__U;
         }
 
-        public static double? GetPQValue(PQ pq, out string unit)
+        public static string GetPQValue(PQ pq, out string unit)
         {
             unit = pq == null ? null : pq.__U;
-            return pq == null || !pq.__VSpecified ? (double?)null : pq.__V;
+            return pq == null || !pq.__VSpecified ? null : pq.__V;
         }
 
         /// <summary>

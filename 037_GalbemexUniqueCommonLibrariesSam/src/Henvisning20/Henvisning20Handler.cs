@@ -18,6 +18,16 @@ using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Tools;
 
 namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Henvisning20
 {
+    // The sibling namespace Messages.Henvisning would hide the root class, and XmlClasses2 repeats the root's
+    // collection classes: these names mean the root's own.
+    using Henvisning = XmlClasses.Henvisning;
+    using ParorendeForesattCollection = XmlClasses.ParorendeForesattCollection;
+    using TilknyttetEnhetCollection = XmlClasses.TilknyttetEnhetCollection;
+    using KontaktpersonHelsepersonellCollection = XmlClasses.KontaktpersonHelsepersonellCollection;
+    using AnsvarForRapportCollection = XmlClasses.AnsvarForRapportCollection;
+    using SendtDokumentCollection = XmlClasses.SendtDokumentCollection;
+    using PasientrelatertKontaktpersonCollection = XmlClasses.PasientrelatertKontaktpersonCollection;
+
     /// <summary>
     ///     Handler for Henvisning (version 2.0).
     /// </summary>
@@ -963,5 +973,10 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 
         public MessageType MessageType { get; }
         public MessageVersion MessageVersion { get; }
+
+        public void Validate()
+        {
+            SerializeMessage(true);
+        }
     }
 }

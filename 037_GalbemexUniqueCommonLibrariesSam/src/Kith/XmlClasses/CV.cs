@@ -32,8 +32,9 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
 	[Serializable, XmlType(TypeName = "PQ", Namespace = "http://www.kith.no/xmlstds")]
 	public class PQ
 	{
-		[XmlAttribute(AttributeName = "V", Form = System.Xml.Schema.XmlSchemaForm.Unqualified, DataType = "double"), EditorBrowsable(EditorBrowsableState.Advanced)]
-		public double __V;
+		// The handlers write and read the quantity as text (Henvisning, Epikrise, Labsvar, EPJ, PO messages).
+		[XmlAttribute(AttributeName = "V", Form = System.Xml.Schema.XmlSchemaForm.Unqualified), EditorBrowsable(EditorBrowsableState.Advanced)]
+		public string __V;
 
 		[XmlIgnore, EditorBrowsable(EditorBrowsableState.Advanced)]
 		public bool __VSpecified;
