@@ -11,7 +11,7 @@ using OPUS.BusinessLogic.Properties;
 
 namespace OPUS.BusinessLogic.Entities
 {
-    public class Dialogue : ExternalMessage
+    public partial class Dialogue : ExternalMessage
     {
         #region Properties
 
@@ -571,21 +571,6 @@ namespace OPUS.BusinessLogic.Entities
             return retVal;
         }
 
-        /// <summary>
-        /// Returns null for any routing type other than INTERNAL or EXTERNAL.
-        /// </summary>
-        public string ToKITHXml(MessageHeaderInfo header, DialogueFormModesEnum mode)
-        {
-            switch (this.MessageRoutingType)
-            {
-                case MessageRoutingTypeEnum.INTERNAL:
-                    return KITHXmlHelper.KITHXmlDialogueInternal(this, header, mode);
-                case MessageRoutingTypeEnum.EXTERNAL:
-                    return KITHXmlHelper.KITHXmlDialogueExternal(this, header, mode);
-                default:
-                    return null;
-            }
-        }
 
         public XDocument ConvertBase64ToXml()
         {

@@ -16,7 +16,7 @@ namespace OPUS.BusinessLogic.Entities
     /// A healthcare message stored as both raw XML and Base64, with routing and sender/receiver
     /// metadata.
     /// </summary>
-    public class ExternalMessage
+    public partial class ExternalMessage
     {
         public Guid MessageGUID { get; set; }
         public Guid? RefToParentGUID { get; set; }
@@ -85,90 +85,6 @@ namespace OPUS.BusinessLogic.Entities
             this.ExternalMessageId = message.ExternalMessageId;
         }
 
-        /// <summary>
-        /// Each call re-detects the type from XmlMessage instead of reading the MessageType
-        /// property.
-        /// </summary>
-        public bool IsMessageType(ExternalMessageTypesEnum type)
-        {
-            return GetMessageType() == type;
-        }
-
-        /// <summary>
-        /// Detects the kind of message from the XmlMessage text, but dialogue subtypes are read
-        /// from MessageBase64, so the two must hold the same content.
-        /// </summary>
-        public ExternalMessageTypesEnum GetMessageType()
-        {
-            // Default result; it is returned unchanged when a Medaxess message matches none of the
-            // checks below.
-            var type = ExternalMessageTypesEnum.APPREC_HELFO;
-
-            ToolsMessageType m;
-            var ms = new MemoryStream();
-            var sw = new StreamWriter(ms);
-            sw.Write(this.XmlMessage);
-            // Flush is needed so the written text reaches the stream before detection reads it.
-            sw.Flush();
-            m = MessageSerializer.AutoDetectMessageType(ms, true);
-            switch (m)
-            {
-                case ToolsMessageType.appointmentBook:
-                    // Only an appointmentBook message holding EgenandelSvar is supported; any
-                    // other throws.
-                    if (this.XmlMessage.Contains("EgenandelSvar"))
-                    {
-                        type = ExternalMessageTypesEnum.EGENANDELSVAR;
-                    }
-                    else
-                    {
-                        throw new NotImplementedException("Unknown enum: " + m.ToString());
-                    }
-                    break;
-                case ToolsMessageType.apprec:
-                    type = ExternalMessageTypesEnum.APPREC;
-                    break;
-                case ToolsMessageType.dialog:
-                    type = GetDialogueType();
-                    break;
-                case ToolsMessageType.kithRemmitanceResponse:
-                    type = ExternalMessageTypesEnum.REMITTANCE_RESPONSE;
-                    break;
-                case ToolsMessageType.kithEnvelope:
-                    type = ExternalMessageTypesEnum.REMITTANCE_KITH;
-                    break;
-                case ToolsMessageType.MedaxessHandler:
-                    // Reuses the same stream that was passed to detection.
-                    var mxHandler = new MedaxessHandler(ms, true);
-                    var mx = mxHandler.GetConvenienceClass();
-                    if (mx is MedaxessBookingReservation)
-                    {
-                        type = ExternalMessageTypesEnum.TIMEBOOKING;
-                    }
-                    else if (mx is MedaxessBookingExport)
-                    {
-                        type = ExternalMessageTypesEnum.TIMESLOT_EXPORT;
-                    }
-                    else if (mx is MedaxessBookingReceipt)
-                    {
-                        type = ExternalMessageTypesEnum.TIMESLOT_EXPORT_RECEIPT;
-                    }
-                    // A null convenience class falls back to the body type, and only
-                    // appointment-request is mapped; anything else keeps the default.
-                    if (mx == null)
-                    {
-                        String headerName = "";
-                        String bodyType = "";
-                        mxHandler.GetBodyType(out headerName, out bodyType);
-                        if (bodyType == "appointment-request")
-                            type = ExternalMessageTypesEnum.TIMEREQUEST;
-                    }
-                    break;
-                default:
-                    throw new NotImplementedException("Unknown enum: " + m.ToString());
-            }
-            return type;
-        }
 
         /// <summary>
         /// Takes a XML message and extracts subtype of type column
