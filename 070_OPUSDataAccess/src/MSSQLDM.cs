@@ -251,6 +251,32 @@ namespace OPUS.DataAccess
 		}
 
 		/// <summary>
+		/// The same read on the caller's open connection inside its transaction, so rows the
+		/// transaction wrote and has not committed are seen; an empty table name fills "Table".
+		/// </summary>
+		internal DataSet ExecuteSQLAdapter(string sql, ref int errorNumber, ref string message, string tableName, SqlConnection connection, SqlTransaction transaction)
+		{
+			DataSet ds = new DataSet();
+			message = "";
+			errorNumber = 0;
+			try
+			{
+				using (SqlCommand cmd = Command(connection, sql))
+				{
+					cmd.Transaction = transaction;
+					using (SqlDataAdapter da = new SqlDataAdapter(cmd))
+						da.Fill(ds, tableName == "" ? "Table" : tableName);
+				}
+			}
+			catch (SqlException ex)
+			{
+				errorNumber = ex.Number;
+				message = ex.Message;
+			}
+			return ds;
+		}
+
+		/// <summary>
 		/// The rows of the result, each an ArrayList of its column values (null for NULL).
 		/// </summary>
 		internal ArrayList ExecuteSQLReader(string sql)

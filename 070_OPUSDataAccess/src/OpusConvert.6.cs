@@ -178,7 +178,7 @@ namespace OPUS.DataAccess
                                 // periodTo reuses the same scheme and hours.
                                 if (periodTo == new DateTime() || i > periodTo)
                                 {
-                                    drScheme = GetScheme((int)drEmployee["EmployeeLicenseID"], i, out periodTo);
+                                    drScheme = GetScheme((int)drEmployee["EmployeeLicenseID"], i, ref periodTo);
 
                                     if (drScheme != null)
                                     {

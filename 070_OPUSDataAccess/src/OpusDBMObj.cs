@@ -576,6 +576,10 @@ namespace OPUS.DataAccess
 				_count = (byte)_checkConstraints.Count;
 			}
 		}
+		internal void Add(string name, string code, OpusAppVer appVer, short modifiedVer)
+		{
+			Add(name, code, appVer, modifiedVer, "");
+		}
 		internal void Add(string name, string code, OpusAppVer appVer, short modifiedVer, string description)
 		{
 			Add(new CheckConstraint(Table, name, code, appVer, modifiedVer, description));

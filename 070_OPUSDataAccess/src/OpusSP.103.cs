@@ -21,11 +21,11 @@ namespace OPUS.DataAccess
             // the attribute above. When a new script version is added, both places must change
             // together, or the chosen range and the stamped version will disagree.
             SP sproc = new SP("UpdateEmployee",
-              ProductVer: OpusAppVer.Opus71,
-              ProductBuild: 1870,
-              ExtraInfo: "",
-              CommandsMinVersion: OpusAppVer.Opus71,
-              CommandsMinBuild: 2090);
+              appVer: OpusAppVer.Opus71,
+              modVer: 1870,
+              description: "",
+              expAppVer: OpusAppVer.Opus71,
+              expDBVer: 2090);
             // _commandLine is a field shared by every script method in this partial class. It is
             // cleared here so that text left over from an earlier method never ends up in this
             // script.
@@ -152,11 +152,11 @@ namespace OPUS.DataAccess
             // 2090 is also the upper build of the previous method, so the two ranges meet at that
             // build.
             SP sproc = new SP("UpdateEmployee",
-              ProductVer: OpusAppVer.Opus71,
-              ProductBuild: 2090,
-              ExtraInfo: "",
-              CommandsMinVersion: OpusAppVer.Opus71,
-              CommandsMinBuild: 2379);
+              appVer: OpusAppVer.Opus71,
+              modVer: 2090,
+              description: "",
+              expAppVer: OpusAppVer.Opus71,
+              expDBVer: 2379);
             // The shared field is cleared again before this script is built.
             _commandLine = "";
             _commandLine += " CREATE PROCEDURE dbo.UpdateEmployee \n";
@@ -258,11 +258,11 @@ namespace OPUS.DataAccess
             // This range covers only builds 2379 to 2388. Its upper bound is the lower bound of
             // the next method.
             SP sproc = new SP("UpdateEmployee",
-              ProductVer: OpusAppVer.Opus71,
-              ProductBuild: 2379,
-              ExtraInfo: "",
-              CommandsMinVersion: OpusAppVer.Opus71,
-              CommandsMinBuild: 2388);
+              appVer: OpusAppVer.Opus71,
+              modVer: 2379,
+              description: "",
+              expAppVer: OpusAppVer.Opus71,
+              expDBVer: 2388);
             // The shared field is cleared before this script is built.
             _commandLine = "";
             _commandLine += " CREATE PROCEDURE dbo.UpdateEmployee \n";
@@ -370,11 +370,11 @@ namespace OPUS.DataAccess
             // This range covers builds 2388 to 2397. The stamped ProductBuild and CommandsMinBuild
             // match the attribute bounds.
             SP sproc = new SP("UpdateEmployee",
-              ProductVer: OpusAppVer.Opus71,
-              ProductBuild: 2388,
-              ExtraInfo: "",
-              CommandsMinVersion: OpusAppVer.Opus71,
-              CommandsMinBuild: 2397);
+              appVer: OpusAppVer.Opus71,
+              modVer: 2388,
+              description: "",
+              expAppVer: OpusAppVer.Opus71,
+              expDBVer: 2397);
             // The shared field is cleared before this script is built.
             _commandLine = "";
             _commandLine += " CREATE PROCEDURE dbo.UpdateEmployee \n";

@@ -11,17 +11,6 @@ namespace OPUS.DataAccess
         /// Shared buffer that every builder method resets to empty and then fills before copying it
         /// into the returned SP, so one instance must not build two procedures at the same time.
         /// </summary>
-        #region Constructors and Properties
-
-        public DB DB { get; set; }
-        internal OPUS.Main.OpusBuild CurrentBuild
-        {
-            // Reads through DB on every call, so DB must be set before any builder that depends on
-            // the build is used.
-            get { return this.DB.CurrentBuild; }
-        }
-
-        #endregion
 
         /// <summary>
         /// The version arguments here match the ones passed to the SP constructor below; both must

@@ -9,7 +9,7 @@ using System.Data.SqlClient;
 
 namespace OPUS.DataAccess
 {
-    partial class OpusSP:IDBManager
+    partial class OpusSP
     {
         #region SelecttodayList
 

@@ -9,7 +9,7 @@ namespace OPUS.DataAccess
     /// below. The next version begins at 1257, so the two ranges meet without a gap. Keep the
     /// attribute and the constructor in step when either is changed.
     /// </summary>
-    [OpusDB("InsertPatient", (short) OpusObject.OpusSP, OpusAppVer.Opus60, 1137, OpusBuild.Default, OpusAppVer.Opus60, 1257)]
+    [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1137, OpusBuild.Default, OpusAppVer.Opus60, 1257)]
       public SP InsertPatient1257()
     {
       SP result = new SP("InsertPatient", OpusAppVer.Opus60, 1137, "", OpusAppVer.Opus60, 1257);
@@ -163,7 +163,7 @@ namespace OPUS.DataAccess
     /// This covers 1257 to 1404 and starts where the previous version ended. The body matches the
     /// previous version except for the two ortho date parameters.
     /// </summary>
-    [OpusDB("InsertPatient", (short) OpusObject.OpusSP, OpusAppVer.Opus60, 1257, OpusBuild.Default, OpusAppVer.Opus60, 1404)]
+    [OpusDB("InsertPatient", 485, OpusAppVer.Opus60, 1257, OpusBuild.Default, OpusAppVer.Opus60, 1404)]
       public SP InsertPatient1404()
     {
       SP result = new SP("InsertPatient", OpusAppVer.Opus60, 1257, "", OpusAppVer.Opus60, 1404);
@@ -300,7 +300,7 @@ namespace OPUS.DataAccess
     /// This version covers 1640 to 1685 under Opus62. It is built from scratch, so it repeats every
     /// step rather than relying on the earlier versions.
     /// </summary>
-    [OpusDB("InsertPatient", (short) OpusObject.OpusSP, OpusAppVer.Opus62, 1640, OpusBuild.Default, OpusAppVer.Opus62, 1685)]
+    [OpusDB("InsertPatient", 485, OpusAppVer.Opus62, 1640, OpusBuild.Default, OpusAppVer.Opus62, 1685)]
       public SP InsertPatient1685()
     {
       SP result = new SP("InsertPatient", OpusAppVer.Opus62, 1640, "", OpusAppVer.Opus62, 1685);

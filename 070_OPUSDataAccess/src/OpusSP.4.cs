@@ -6,7 +6,6 @@ namespace OPUS.DataAccess
     using Microsoft.VisualBasic;
 
     using OPUS;
-    using DBManager;
     using OPUS.Main;
     using System.Windows.Forms;
 

@@ -8,7 +8,7 @@ namespace OPUS.DataAccess
             /// <summary>
             /// Procedure that updates an Enterprise
             /// </summary>
-            [OpusDB(spName:"UpdateEnterprise", spSubVersion:1560, minAppVer:OpusAppVer.Opus62, minBuild:1500, maxAppVer:OpusAppVer.Opus62, maxBuild:1646)]
+            [OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus62, 1500, OpusAppVer.Opus62, 1646)]
             public SP UpdateEnterprise1646()
             {
                 // These constructor arguments repeat the version and build range given in the
@@ -145,7 +145,7 @@ namespace OPUS.DataAccess
             /// <summary>
             /// Procedure that updates an Enterprise
             /// </summary>
-            [OpusDB(spName: "UpdateEnterprise", spSubVersion: 1560, minAppVer: OpusAppVer.Opus62, minBuild: 1646, maxAppVer: OpusAppVer.Opus70, maxBuild: 1743)]
+            [OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus62, 1646, OpusAppVer.Opus70, 1743)]
             public SP UpdateEnterprise1743()
             {
                 // The constructor range must match the attribute above: Opus62 build 1646 up to
@@ -248,7 +248,7 @@ namespace OPUS.DataAccess
             /// <summary>
             /// Procedure that updates an Enterprise
             /// </summary>
-            [OpusDB(spName: "UpdateEnterprise", spSubVersion: 1560, minAppVer: OpusAppVer.Opus70, minBuild: 1743, maxAppVer: OpusAppVer.Opus71, maxBuild: 1972)]
+            [OpusDB("UpdateEnterprise", 1560, OpusAppVer.Opus70, 1743, OpusAppVer.Opus71, 1972)]
             public SP UpdateEnterprise1972()
             {
                 // The constructor range must match the attribute above: Opus70 build 1743 up to

@@ -5,7 +5,6 @@ using OPUS.Main;
 using Microsoft.SqlServer.Management.Smo;
 using System.Linq;
 using System.Windows.Forms;
-using BookingModel = OPUS.Booking.BookingModel;
 using System.Text;
 
 namespace OPUS.DataAccess

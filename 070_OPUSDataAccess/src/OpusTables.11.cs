@@ -197,22 +197,22 @@ namespace OPUS.DataAccess
             // which are carried as included columns only. Each array holds one string with the
             // comma-separated list inside it, not one element per column. Entries added later
             // should keep that format.
-            tJournal.Indexes.Add("IX_INC_PID_KODE_REFTBID_3", false, OpusAppVer.Opus70, 0, "", columns: new[] { "[BID], [RID], [Dato]" },keys:  new[] { "[PID] ASC, [Kode] ASC, [RefTBID] ASC" });
+            tJournal.Indexes.Add("IX_INC_PID_KODE_REFTBID_3", false, OpusAppVer.Opus70, 0, "", includeFields: new[] { "[BID], [RID], [Dato]" },fields: new[] { "[PID] ASC, [Kode] ASC, [RefTBID] ASC" });
             // The keys RID, Status, TVRID and InsuranceSystem come first. ID, PID, TakstID, Hon
             // and Fordeling are only carried in the index, so queries on those alone cannot seek
             // here.
-            tJournal.Indexes.Add("INC_IX_Journal_RID_Status_TVRID_InsuranceSystem_5", false, OpusAppVer.Opus70, 0, "", columns: new[] { "[ID],[PID],[TakstID],[Hon],[Fordeling]" }, keys: new[] { "[RID],[Status],[TVRID],[InsuranceSystem]" }
+            tJournal.Indexes.Add("INC_IX_Journal_RID_Status_TVRID_InsuranceSystem_5", false, OpusAppVer.Opus70, 0, "", includeFields: new[] { "[ID],[PID],[TakstID],[Hon],[Fordeling]" }, fields: new[] { "[RID],[Status],[TVRID],[InsuranceSystem]" }
                 );
             // The key list here runs to nine columns with PID first. The seven included columns
             // let matching queries read their amounts and dates without touching the table.
-            tJournal.Indexes.Add("INC_IX_Journal_PID_RID_ID_Skjult_Kode_Status_InsuranceSystem_Fordeling_TVRID_7", false, OpusAppVer.Opus71, 0, "", columns: new[] { "[TakstID], [Dato], [Hon], [RefHon], [RefTB], [FkHon2], [BehDato]" }, keys: new[] { "[PID] ASC, [RID] ASC, [ID] ASC, [Skjult] ASC, [Kode] ASC, [Status] ASC, [InsuranceSystem] ASC, [Fordeling] ASC, [TVRID] ASC" });
+            tJournal.Indexes.Add("INC_IX_Journal_PID_RID_ID_Skjult_Kode_Status_InsuranceSystem_Fordeling_TVRID_7", false, OpusAppVer.Opus71, 0, "", includeFields: new[] { "[TakstID], [Dato], [Hon], [RefHon], [RefTB], [FkHon2], [BehDato]" }, fields: new[] { "[PID] ASC, [RID] ASC, [ID] ASC, [Skjult] ASC, [Kode] ASC, [Status] ASC, [InsuranceSystem] ASC, [Fordeling] ASC, [TVRID] ASC" });
             // This index on AnBetID arrives at Opus71 build 2131, even though the column itself
             // has existed since Opus51.
             tJournal.Indexes.Add("IX_Journal_AnBetID", false, OpusAppVer.Opus71, 2131, (string[])new string[] { "AnBetID" });
             // The keys are Kode and RefTBID, with CodeY only carried along. The earlier
             // IX_Journal_REFTBID has RefTBID as its leading key, so each index serves a different
             // filter.
-            tJournal.Indexes.Add("IX_Journal_Kode_RefTBID", false, OpusAppVer.Opus71, 2759, "", columns: new[] {"[CodeY]"}, keys : new[] { "[Kode],[RefTBID]"});
+            tJournal.Indexes.Add("IX_Journal_Kode_RefTBID", false, OpusAppVer.Opus71, 2759, "", includeFields: new[] {"[CodeY]"}, fields: new[] { "[Kode],[RefTBID]"});
 
             // The returned Table is the same instance that was already added to objDB.Tables
             // above.

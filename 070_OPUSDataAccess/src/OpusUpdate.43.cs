@@ -1,8 +1,6 @@
 using System;
 using System.Text;
 using System.Windows.Forms;
-using ListValueType = OPUS.Main.Business.Common.ListValueType;
-using CValMisc = OPUS.Main.Business.CountyValues.Misc;
 using OPUS.Main;
 
 namespace OPUS.DataAccess

@@ -3,7 +3,6 @@ using System.Text;
 using OPUS.Main;
 using System.Windows.Forms;
 
-using MyReg = OPUS.Properties.Resources;
 
 namespace OPUS.DataAccess
 {

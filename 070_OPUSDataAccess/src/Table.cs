@@ -91,6 +91,11 @@ namespace OPUS.DataAccess
 			Description = "";
 		}
 
+		internal Table(string name) : this()
+		{
+			Name = name;
+		}
+
 		internal Table(string name, OpusAppVer appVer, short modifiedVer) : this(name, appVer, modifiedVer, "")
 		{
 		}
