@@ -149,4 +149,90 @@ namespace OPUS.DataAccess
 		}
 	}
 
+	// The seed tables OpusDBPredef.2/.3 fill: an ID column first (DBModifier leaves it out of the
+	// insert with the five version columns, so Columns.Count - 6 is the number of columns it
+	// writes), then the table's own columns as its stored procedures and views name them.
+	[Serializable]
+	public partial class DSSetting : DataSet
+	{
+		public DSSetting()
+		{
+			DataSetName = "DSSetting";
+			Tables.Add(new SettingDataTable());
+		}
+
+		public SettingDataTable Setting
+		{
+			get { return (SettingDataTable)Tables["Setting"]; }
+		}
+
+		[Serializable]
+		public class SettingDataTable : DataTable
+		{
+			public SettingDataTable() : base("Setting")
+			{
+				Columns.Add("ID", typeof(int));
+				Columns.Add("SettingID", typeof(int));
+				Columns.Add("SettingGroupCode", typeof(int));
+				Columns.Add("SettingCode", typeof(int));
+				Columns.Add("SettingType", typeof(short));
+				Columns.Add("SettingDataType", typeof(string));
+				Columns.Add("DefaultValue", typeof(string));
+				Columns.Add("Description", typeof(string));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["SettingID"] };
+			}
+
+			public DataRow AddSettingRow(int ID, int SettingID, int SettingGroupCode, int SettingCode, short SettingType, string SettingDataType, string DefaultValue, string Description, short AppVer, short DBVer, int OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add(ID, SettingID, SettingGroupCode, SettingCode, SettingType, SettingDataType, DefaultValue, Description, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+	}
+
+	[Serializable]
+	public partial class DSPermissionEntity : DataSet
+	{
+		public DSPermissionEntity()
+		{
+			DataSetName = "DSPermissionEntity";
+			Tables.Add(new PermissionEntityDataTable());
+		}
+
+		public PermissionEntityDataTable PermissionEntity
+		{
+			get { return (PermissionEntityDataTable)Tables["PermissionEntity"]; }
+		}
+
+		[Serializable]
+		public class PermissionEntityDataTable : DataTable
+		{
+			public PermissionEntityDataTable() : base("PermissionEntity")
+			{
+				Columns.Add("ID", typeof(int));
+				Columns.Add("PermissionEntityID", typeof(int));
+				Columns.Add("PermissionType_ID", typeof(int));
+				Columns.Add("PermissionEntityGroup_ID", typeof(int));
+				Columns.Add("Name", typeof(string));
+				Columns.Add("Description", typeof(string));
+				Columns.Add("DefaultPermission", typeof(int));
+				Columns.Add("SortOrder", typeof(int));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["PermissionEntityID"] };
+			}
+
+			public DataRow AddPermissionEntityRow(OPUS.Main.Entity ID, OPUS.Main.Entity PermissionEntityID, OPUS.Main.PermissionType PermissionType_ID, OPUS.Main.EntityGroup PermissionEntityGroup_ID, string Name, string Description, int DefaultPermission, int SortOrder, short AppVer, short DBVer, OPUS.Main.OpusBuild OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add((int)ID, (int)PermissionEntityID, (int)PermissionType_ID, (int)PermissionEntityGroup_ID, Name, Description, DefaultPermission, SortOrder, AppVer, DBVer, (int)OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+	}
 }
