@@ -2936,7 +2936,7 @@ namespace OPUS.WebService
             return mainFacade.UpdateExternalServicesToSource(DataSetToUpdate);
         }
 
-        public OpusResponse SendOpecXml(string xmlFileToSend)
+        public OPUS.DataAccess.Main.OpusResponse SendOpecXml(string xmlFileToSend)
         {
             OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
             mainFacade.LoginInfo = this.LoginInfo;
