@@ -676,6 +676,7 @@ namespace OPUS.Main
         frameFrameSetting = 661,
         framePDocument = 662,
         frameRunMain = 663,
-        frmPatientCountyJournal = 664
+        frmPatientCountyJournal = 664,
+        MainForm = 665
     }
 }

@@ -101,7 +101,8 @@ namespace OPUS.Main
         Finland = 0x0020,
         Iceland = 0x0040,
         General = 0x7FFF,
-        SE = Sweden
+        SE = Sweden,
+        UnitedKingdom = 0x0080
     }
 
     [Serializable]
@@ -134,7 +135,11 @@ namespace OPUS.Main
     {
         None = 0,
         Private = 1,
-        PublicSector = 2
+        PublicSector = 2,
+        ServiceForMore = 3,
+        Dental = 4,
+        Call_Center = 5,
+        NorwayPublicSector = 6
     }
 
     [Serializable]
@@ -143,7 +148,9 @@ namespace OPUS.Main
     {
         None = 0,
         University = 1,
-        Military = 2
+        Military = 2,
+        Shop = 4,
+        StandAlone = 8
     }
 
     [Serializable]
@@ -249,7 +256,13 @@ namespace OPUS.Main
         TotalState = Read + Create + Modify + Delete + View + Yes + Own + All + FullControl + District,        
         
         
-        District = 512
+        District = 512,
+
+        // Written from callers (009 handlers, 055, 007): WRITE asks for both create and modify;
+        // View_Protected and Levittivarning are rights of their own, each an unused bit.
+        WRITE = Create | Modify,
+        View_Protected = 1024,
+        Levittivarning = 2048
     }
 
     [Serializable]

@@ -8,7 +8,8 @@ namespace OPUS.Main
         ValidateCostEstimate = 4,
         ValidateOnly = 5,
         AfterCheck = 6,
-        PreAssessmentSTBValidateSubmit = 7
+        PreAssessmentSTBValidateSubmit = 7,
+        LiveMode = 8
     }
 
     /// <summary>

@@ -83,7 +83,8 @@ namespace OPUS.Main
     public enum SMS_State : short
     {
         Inactive = 0,
-        Active = 1
+        Active = 1,
+        Off = Inactive
     }
 
     /// <summary>

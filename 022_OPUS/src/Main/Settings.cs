@@ -224,7 +224,9 @@ namespace OPUS.Main
         Phone = 5,
         OrgNo = 6,
         RegisteredOffice = 7,
-        Email = 8
+        Email = 8,
+        Company = 16,
+        PostalCode = 32
     }
 
     /// <summary>
@@ -325,7 +327,8 @@ namespace OPUS.Main
         ShowYearlyTreatment = 74,
         ShowEmptyYTInvoices = 75,
         ActivateInsurancePayeeWithSchool = 76,
-        DefaultPdf = 77
+        DefaultPdf = 77,
+        ShowNoRecallAlert = 78
 
     }
 

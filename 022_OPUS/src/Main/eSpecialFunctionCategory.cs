@@ -35,10 +35,12 @@ namespace OPUS.Main
         Orthodontics = 10,
 
         DefaultUserGroup = 11,
+        SetPermissionGroupDefault = 11,
 
         NationalRegistryData = 12,
 
         MaterialRegister = 13,
+        Material = 13,
 
         ICD10Diagnosis = 14,
     }

@@ -14,6 +14,7 @@ namespace OPUS.Main
         ConnectToBusiness = 3,
         ConnectToEmployee = 4,
         ConnectToProvider = 4,
-        ExcludeTreatmentCodeUpdate = 5
+        ExcludeTreatmentCodeUpdate = 5,
+        DoNotDeleteExtractedSource = 6
     };
 }

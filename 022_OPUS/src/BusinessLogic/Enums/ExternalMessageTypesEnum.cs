@@ -24,6 +24,10 @@ namespace OPUS.BusinessLogic
         RemittanceResponse_KI = 19,
         RemittanceResponse_KITH = 20,
         TIMEBOOKING_RESPONSE = 21,
-        TIMEBOOKING_CANCELLATION = 22
+        TIMEBOOKING_CANCELLATION = 22,
+        Recall = 23,
+        Reminder = 24,
+        DocumentationAid = 25,
+        Unknown = 26
     }
 }

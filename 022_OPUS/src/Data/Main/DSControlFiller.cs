@@ -248,10 +248,11 @@ namespace OPUS.Data.Main
                 Columns.Add("ActorID", typeof(int));
                 Columns.Add("FullName", typeof(string));
                 Columns.Add("DisplayedName", typeof(string));
-                Columns.Add("EmployeeNo", typeof(int));
+                Columns.Add("EmployeeNo", typeof(string));
                 Columns.Add("EmployeeLicenseID", typeof(int));
                 Columns.Add("Active", typeof(bool));
                 Columns.Add("ActiveLicense", typeof(bool));
+                Columns.Add("Colour", typeof(int));
             }
 
             public EmployeeRow this[int index]
@@ -319,9 +320,9 @@ namespace OPUS.Data.Main
                 set { this["DisplayedName"] = value; }
             }
 
-            public int EmployeeNo
+            public string EmployeeNo
             {
-                get { return (int)this["EmployeeNo"]; }
+                get { return (string)this["EmployeeNo"]; }
                 set { this["EmployeeNo"] = value; }
             }
 
@@ -341,6 +342,17 @@ namespace OPUS.Data.Main
             {
                 get { return (bool)this["ActiveLicense"]; }
                 set { this["ActiveLicense"] = value; }
+            }
+
+            public int Colour
+            {
+                get { return (int)this["Colour"]; }
+                set { this["Colour"] = value; }
+            }
+
+            public bool IsColourNull()
+            {
+                return IsNull("Colour");
             }
 
             public bool IsDisplayedNameNull()

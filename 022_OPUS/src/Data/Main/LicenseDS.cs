@@ -260,6 +260,7 @@ namespace OPUS.Data.Main
                 Columns.Add("BusinessIntID", typeof(int));
                 Columns.Add("BusinessOPUSID", typeof(int));
                 Columns.Add("BusinessName", typeof(string));
+                Columns.Add("BusinessID", typeof(int));
                 Columns.Add("LicenseProfileInt_ID", typeof(int));
                 Columns.Add("CheckSum", typeof(int));
             }
@@ -329,6 +330,12 @@ namespace OPUS.Data.Main
                 set { this["BusinessName"] = value; }
             }
 
+            public int BusinessID
+            {
+                get { return (int)this["BusinessID"]; }
+                set { this["BusinessID"] = value; }
+            }
+
             public int LicenseProfileInt_ID
             {
                 get { return (int)this["LicenseProfileInt_ID"]; }
@@ -350,6 +357,7 @@ namespace OPUS.Data.Main
                 TableName = "EmployeeInt";
                 Columns.Add("EmployeeIntID", typeof(int));
                 Columns.Add("EmployeeOPUSID", typeof(int));
+                Columns.Add("EmployeeID", typeof(int));
                 Columns.Add("EmployeeNo", typeof(int));
                 Columns.Add("EmployeeType", typeof(string));
                 Columns.Add("Title", typeof(string));
@@ -417,6 +425,12 @@ namespace OPUS.Data.Main
             {
                 get { return (int)this["EmployeeOPUSID"]; }
                 set { this["EmployeeOPUSID"] = value; }
+            }
+
+            public int EmployeeID
+            {
+                get { return (int)this["EmployeeID"]; }
+                set { this["EmployeeID"] = value; }
             }
 
             public int EmployeeNo

@@ -14,6 +14,7 @@ namespace OPUS.Data.Scheduler
         User = 16,
         Treatment = 32,
         BookingHistory = 64,
-        SMS = 128
+        SMS = 128,
+        StartEnd = 256
     }
 }

@@ -12,6 +12,7 @@ namespace OPUS.Data.Scheduler
         Treatment = 4,
         DentalRecord = 8,
         BookingHistory = 16,
-        ExecuteOrder = 32
+        ExecuteOrder = 32,
+        GhostBooking = 64
     }
 }

@@ -29,5 +29,34 @@ namespace OPUS.DataAccess.Main
             GetData();
             return DataSetToUse;
         }
+
+        public virtual DataSet GetExternalUserByUser(int userID, DataSet dataSet)
+        {
+            DataSetToUse = dataSet;
+            SelectString = "SELECT ExternalUser.* FROM ExternalUser " +
+                           "INNER JOIN [User] ON [User].ExternalUser_ID = ExternalUser.ExternalUserID " +
+                           "WHERE [User].UserID = @UserID";
+            selectParamsArrList = new ArrayList();
+            selectParamsArrList.Add(new SqlParameter("@UserID", userID));
+            tableMapArray = new ArrayList();
+            tableMapArray.Add(new system.DataTableMapping("Table", "ExternalUser"));
+            UpdRowSource = UpdateRowSource.Both;
+            CmdType = CommandType.Text;
+            GetData();
+            return DataSetToUse;
+        }
+
+        public virtual DataSet GetExternalUserList(DataSet dataSet)
+        {
+            DataSetToUse = dataSet;
+            SelectString = "SELECT ExternalUser.* FROM ExternalUser";
+            selectParamsArrList = new ArrayList();
+            tableMapArray = new ArrayList();
+            tableMapArray.Add(new system.DataTableMapping("Table", "ExternalUser"));
+            UpdRowSource = UpdateRowSource.Both;
+            CmdType = CommandType.Text;
+            GetData();
+            return DataSetToUse;
+        }
     }
 }

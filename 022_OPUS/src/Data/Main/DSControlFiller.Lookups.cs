@@ -1,0 +1,114 @@
+// Written from its callers (009 OpusGlobal, OPUSPermission, PatientHandlerBase): look-ups over the
+// cached control lists. The tables carry no primary key, so the Find methods search the rows; the
+// first matching row answers, as a key look-up would for unique keys.
+using System;
+using System.Data;
+
+namespace OPUS.Data.Main
+{
+    public partial class DSControlFiller
+    {
+        /// <summary>The enterprise of the first EnterpriseBusiness row of the business; null when none.</summary>
+        public int? GetFirstEnterpriseIDByBusinessID(int businessID)
+        {
+            foreach (EnterpriseBusinessRow row in EnterpriseBusiness)
+            {
+                if (row.RowState != DataRowState.Deleted && row.Business_ID == businessID)
+                    return row.Enterprise_ID;
+            }
+            return null;
+        }
+
+        /// <summary>
+        /// The ActorID of the employee with the number; 0 when none. The list holds the number as
+        /// text padded with zeros ("0023"), so it is compared by value.
+        /// </summary>
+        public int GetEmployeeIDByEmployeeNo(int employeeNo)
+        {
+            int rowNo;
+            foreach (EmployeeRow row in Employee)
+            {
+                if (row.RowState != DataRowState.Deleted && !row.IsNull("EmployeeNo")
+                    && int.TryParse(row.EmployeeNo, out rowNo) && rowNo == employeeNo)
+                    return row.ActorID;
+            }
+            return 0;
+        }
+
+        /// <summary>True when the employee is in the list and marked Active.</summary>
+        public bool IsEmployeeActive(int employeeID)
+        {
+            EmployeeRow row = Employee.FindByActorID(employeeID);
+            return row != null && !row.IsNull("Active") && row.Active;
+        }
+
+        /// <summary>The displayed name of the employee; an empty string when unknown or not set.</summary>
+        public string GetEmployeeDisplayedNameByEmployeeID(int employeeID)
+        {
+            EmployeeRow row = Employee.FindByActorID(employeeID);
+            return row != null && !row.IsDisplayedNameNull() ? row.DisplayedName : string.Empty;
+        }
+
+        /// <summary>The ActorID of the business with the licence id; 0 when none.</summary>
+        public int GetBusinessActorIDByLicenseID(int businessLicenseID)
+        {
+            foreach (BusinessRow row in Business)
+            {
+                if (row.RowState != DataRowState.Deleted && !row.IsNull("BusinessLicenseID") && row.BusinessLicenseID == businessLicenseID)
+                    return row.ActorID;
+            }
+            return 0;
+        }
+
+        /// <summary>The ActorID of the business with the licence id whose licence is active; 0 when none.</summary>
+        public int GetBusinessActorIDByActiveLicense(int businessLicenseID)
+        {
+            foreach (BusinessRow row in Business)
+            {
+                if (row.RowState != DataRowState.Deleted && !row.IsNull("BusinessLicenseID") && row.BusinessLicenseID == businessLicenseID
+                    && !row.IsNull("ActiveLicense") && row.ActiveLicense)
+                    return row.ActorID;
+            }
+            return 0;
+        }
+
+        public partial class EmployeeDataTable
+        {
+            public EmployeeRow FindByActorID(int actorID)
+            {
+                foreach (EmployeeRow row in this)
+                {
+                    if (row.RowState != DataRowState.Deleted && row.ActorID == actorID)
+                        return row;
+                }
+                return null;
+            }
+        }
+
+        public partial class EnterpriseBusinessDataTable
+        {
+            public EnterpriseBusinessRow FindByEnterprise_IDBusiness_ID(int enterprise_ID, int business_ID)
+            {
+                foreach (EnterpriseBusinessRow row in this)
+                {
+                    if (row.RowState != DataRowState.Deleted && row.Enterprise_ID == enterprise_ID && row.Business_ID == business_ID)
+                        return row;
+                }
+                return null;
+            }
+        }
+
+        public partial class BusinessEmployeeDataTable
+        {
+            public BusinessEmployeeRow FindByBusiness_IDEmployee_ID(int business_ID, int employee_ID)
+            {
+                foreach (BusinessEmployeeRow row in this)
+                {
+                    if (row.RowState != DataRowState.Deleted && row.Business_ID == business_ID && row.Employee_ID == employee_ID)
+                        return row;
+                }
+                return null;
+            }
+        }
+    }
+}
