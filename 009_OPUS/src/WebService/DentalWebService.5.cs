@@ -15,7 +15,6 @@ using OPUS.Server.Facade;
 using OPUS.Main;
 using OPUS.Global;
 
-using OPUS.DataAccess.Dental.TandenV3;
 
 namespace OPUS.WebService
 {
@@ -55,18 +54,6 @@ namespace OPUS.WebService
             return (d.GetSePreDefDentalContractByBusinessID_V3(businessID));
         }
 
-        /// <summary>
-        /// The content is passed through as the bytes given, and the certificate is handed to the
-        /// business layer as received. Nothing is checked or changed here.
-        /// </summary>
-        public ReceiptType FileSendAttachment_V3(int businessID, string clinicId, string orgNumber, string userId, string filename, string contentType,
-            byte[] base64Content, string externalId, string transactionid, bool endflag, Guid requestId, X509Certificate2 cert)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = this.LoginInfo;
-            return (d.FileSendAttachment_V3(businessID, clinicId, orgNumber, userId, filename, contentType,
-                base64Content, externalId, transactionid, endflag, requestId, cert));
-        }
 
         public DataSet GetClaimInfoByID_V3(int SeClaimMessageID, int fkActorID)
         {

@@ -1,0 +1,38 @@
+// Moved here unchanged from DentalWebService.5.cs: the members that pass FK Tanden V3 web-service types (their
+// generated proxy classes are not in the first commit); left out of the build until those types stand.
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Web;
+using System.Web.Services;
+using System.Web.Services.Protocols;
+using System.Collections;
+using System.Data;
+using System.Data.SqlClient;
+using System.Security.Cryptography.X509Certificates;
+using OPUS.Data;
+using OPUS.Data.Main;
+using OPUS.Data.Dental;
+using OPUS.Server.Facade;
+using OPUS.Main;
+using OPUS.Global;
+using OPUS.DataAccess.Dental.TandenV3;
+
+namespace OPUS.WebService
+{
+    public partial class DentalWebService : BaseServer
+    {
+        /// <summary>
+        /// The content is passed through as the bytes given, and the certificate is handed to the
+        /// business layer as received. Nothing is checked or changed here.
+        /// </summary>
+        public ReceiptType FileSendAttachment_V3(int businessID, string clinicId, string orgNumber, string userId, string filename, string contentType,
+            byte[] base64Content, string externalId, string transactionid, bool endflag, Guid requestId, X509Certificate2 cert)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = this.LoginInfo;
+            return (d.FileSendAttachment_V3(businessID, clinicId, orgNumber, userId, filename, contentType,
+                base64Content, externalId, transactionid, endflag, requestId, cert));
+        }
+    }
+}
