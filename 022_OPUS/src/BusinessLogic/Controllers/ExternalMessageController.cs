@@ -1,6 +1,7 @@
 // Written from its callers (Facade.ExternalMessages, DialogueController, RemittanceController,
 // RemittanceResponse, FileController): stores and reads the attachments of the external messages
-// (remittances, responses, dialogues) in the file table, linked to the message's journal record.
+// (remittances, responses, dialogues) in the file table, linked to the message's journal record; and, for
+// OpusGlobal, the incoming messages of a patient registered for an employee and their outgoing replies.
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data.SqlClient;
@@ -70,6 +71,36 @@ namespace OPUS.BusinessLogic.Controllers
         public bool CheckReceiverEmployeeExists(ExternalMessage message)
         {
             return message.Employee_ID != 0;
+        }
+
+        /// <summary>
+        /// The incoming messages of a patient that are registered for an employee, one row each with the
+        /// message's id as ExternalMessageID (OpusGlobal's access check for referred patients).
+        /// </summary>
+        public System.Data.DataSet GetRegisteredIncomingExternalMessage(int employeeActorID, int patientActorID)
+        {
+            var parameters = new List<SqlParameter>
+            {
+                new SqlParameter("@Employee_ID", employeeActorID),
+                new SqlParameter("@Customer_ID", patientActorID)
+            };
+            return DatabaseFactory.ExecuteDataSet("SELECT MessageGUID AS ExternalMessageID FROM MessageCentral " +
+                "WHERE MessageDirection IN ('I', 'Incoming') AND Employee_ID = @Employee_ID AND Customer_ID = @Customer_ID", null, parameters);
+        }
+
+        /// <summary>
+        /// The number of outgoing replies to an incoming message of a patient that involve an employee.
+        /// </summary>
+        public int AreThereOutgoingExternalMessages(System.Guid externalMessageID, int patientActorID, int employeeID)
+        {
+            var parameters = new List<SqlParameter>
+            {
+                new SqlParameter("@ParentGUID", externalMessageID),
+                new SqlParameter("@Customer_ID", patientActorID),
+                new SqlParameter("@Employee_ID", employeeID)
+            };
+            return DatabaseFactory.ExecuteScalar("SELECT COUNT(*) FROM MessageCentral WHERE MessageDirection = 'O' " +
+                "AND RefToParentGUID = @ParentGUID AND Customer_ID = @Customer_ID AND Employee_ID = @Employee_ID", null, parameters);
         }
     }
 }
