@@ -472,7 +472,7 @@ namespace WrapperSwedbankPay
             
             LatestTransaction = new LatestTransaction
                                 {
-                                    TerminalType = (int)PayTerminalTerminalTypes.SwedbankPay,
+                                    TerminalType = (int)PayTerminalTypes.ptSwedbankPay,
                                     JournalID = Convert.ToInt32(splittedSplittedReference[splittedSplittedReference.Length - 1]),
                                     Amount = -((double) Convert.ToDouble(splittedSplittedReference[0]) / 100),
                                     PaymentActorId = paymentActorId,

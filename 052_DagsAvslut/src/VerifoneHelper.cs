@@ -49,7 +49,7 @@ namespace DagsAvslut
         {
             _mainForm.EnableButtonStart(true);
             _mainForm.richTextBox1.Clear();
-            _mainForm.Print(_receipt, isSettle: true);
+            _mainForm.Print(_receipt, printToConsole: true);
             _mainForm.SaveReconciliation(TerminalType.Verifone);
             DialogService.ShowInformation(string.Format(Resources.ReconciliationMessage_Success, "Verifone"));
             _mainForm.PrintReceipt();

@@ -1,5 +1,6 @@
 using Newtonsoft.Json;
 using OPUS.BusinessLogic;
+using Const = OPUS.BusinessLogic.Const;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.Global;
 using System;

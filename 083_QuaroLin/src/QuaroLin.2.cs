@@ -28,7 +28,7 @@ namespace QuaroLin
     }
 
     /// <summary>
-    /// The explicit values 0 to 11 fix each capability's number, so order and values must be kept.
+    /// The explicit values 0 to 13 fix each capability's number, so order and values must be kept.
     /// </summary>
     public enum SaleCapabilitiesEnum
     {
@@ -43,7 +43,10 @@ namespace QuaroLin
         CustomerInput = 8,
         PrinterReceipt =  9,
         PrinterDocument   = 10,
-        PrinterVoucher   = 11
+        PrinterVoucher   = 11,
+        // The two names WrapperSwedbankPay (020) sends as (SE_Retur | SE), on the next free values.
+        SE = 12,
+        SE_Retur = 13
     }
 
     internal enum MessageTypes
