@@ -3,7 +3,10 @@
 // the common patient save over the procedures that 070 creates (InsertPatient, UpdatePatient,
 // DeletePatient, InsertDentalPatient, UpdateDentalPatient, DeleteDentalPatient), beside
 // PatientFetcherBase. Patient rows are keyed by ActorID and carry the row version TS_MainActor,
-// as in CustomerModifier.
+// as in CustomerModifier. The single-value updates at the end (called by 019 Main) have no
+// procedure of their own in 070: they are parameterized SQL over the columns 070 defines
+// (PatientActor, Impression, CustomerActor; the country columns through the Patient view);
+// DeletePatient runs the DeletePatient procedure.
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -286,5 +289,281 @@ namespace OPUS.DataAccess.Main
             command.CommandText = "UPDATE PatientActor SET RegQuitted = GETDATE() WHERE RegQuitted IS NULL AND ActorID IN (" + string.Join(", ", names) + ")";
             return ExecuteNonQuery(ref command) > 0;
         }
+
+        #region Single patient values (written from the callers in 019 Main and 009 PatientHandlerBase)
+
+        /// <summary>
+        /// The stored web booking password of a web application user; the user name is the
+        /// patient's DisplayedPersonalNo, as GetAllWebApplicationUsers lists it. The password is
+        /// kept as a hash (GetPatientLoginForInternetApplication compares HASHBYTES); a binary
+        /// value is given back as 0x and hex digits. Null when the user has none.
+        /// </summary>
+        public string GetWebApplicationPassword(string username)
+        {
+            SqlCommand command = new SqlCommand("SELECT wu.Password FROM Patient p INNER JOIN WebBookingUsers wu ON wu.UserID = p.ActorID WHERE p.DisplayedPersonalNo = @UserName");
+            command.Parameters.Add(new SqlParameter("@UserName", username ?? string.Empty));
+            object password = ExecuteSQLScalar(ref command);
+            if (password == null || password == DBNull.Value)
+            {
+                return null;
+            }
+            byte[] hash = password as byte[];
+            if (hash != null)
+            {
+                return "0x" + BitConverter.ToString(hash).Replace("-", "");
+            }
+            return password.ToString();
+        }
+
+        /// <summary>
+        /// Orthodontic refund of the patient (OrthoRefund of the country table, through the
+        /// Patient view).
+        /// </summary>
+        public bool UpdateOrthoRefund(int actorID, short refund)
+        {
+            return UpdatePatientValue("Patient", "OrthoRefund", actorID, refund);
+        }
+
+        /// <summary>
+        /// Moves customers to a new registered business and employee (CustomerActor
+        /// RespBusiness_ID/RespEmployee_ID), as RecallModifier.UpdateRecallProvider does for
+        /// recalls: with a comma separated list of actor IDs only those change and the old IDs are
+        /// ignored; with an empty list every customer of the old IDs changes (-2 matches NULL,
+        /// -1 nothing, 0 any value).
+        /// </summary>
+        public bool UpdateRegisteredProvider(string actorID, int oldBusID, int oldEmpID, int newBusID, int newEmpID)
+        {
+            List<SqlParameter> parameters = new List<SqlParameter>();
+            parameters.Add(new SqlParameter("@NewBusID", newBusID));
+            parameters.Add(new SqlParameter("@NewEmpID", newEmpID));
+            string where;
+            if (actorID.Length != 0)
+            {
+                string[] actorIDs = actorID.Split(',');
+                string[] paramNames = new string[actorIDs.Length];
+                for (int i = 0; i < actorIDs.Length; i++)
+                {
+                    paramNames[i] = "@ActorID" + i.ToString();
+                    parameters.Add(new SqlParameter(paramNames[i], int.Parse(actorIDs[i].Trim(' ', '\''))));
+                }
+                where = "ActorID IN (" + string.Join(", ", paramNames) + ")";
+            }
+            else
+            {
+                where = ProviderFilter("RespBusiness_ID", "@OldBusID", oldBusID, parameters) + " AND " + ProviderFilter("RespEmployee_ID", "@OldEmpID", oldEmpID, parameters);
+            }
+
+            updateParams = parameters.ToArray();
+            InsertString = "";
+            UpdateString = "UPDATE CustomerActor SET RespEmployee_ID = @NewEmpID, RespBusiness_ID = @NewBusID WHERE " + where;
+            DeleteString = "";
+            SourceTable = "CustomerActor";
+            CmdType = CommandType.Text;
+
+            return (this.SaveData() != 0);
+        }
+
+        private static string ProviderFilter(string column, string paramName, int oldID, List<SqlParameter> parameters)
+        {
+            switch (oldID)
+            {
+                case -2:
+                    return column + " IS NULL";
+                case -1:
+                    return "1 = 0";
+                case 0:
+                    return "1 = 1";
+                default:
+                    parameters.Add(new SqlParameter(paramName, oldID));
+                    return column + " = " + paramName;
+            }
+        }
+
+        /// <summary>
+        /// Renames a patient (health) group: every patient of previousGroup gets newGroup
+        /// (HealthGroup of the country table, through the Patient view).
+        /// </summary>
+        public void UpdatePatientGroup(string previousGroup, string newGroup)
+        {
+            updateParams = new SqlParameter[2];
+            updateParams[0] = new SqlParameter("@PreviousGroup", previousGroup);
+            updateParams[1] = new SqlParameter("@NewGroup", newGroup);
+            InsertString = "";
+            UpdateString = "UPDATE Patient SET HealthGroup = @NewGroup WHERE HealthGroup = @PreviousGroup";
+            DeleteString = "";
+            SourceTable = "Patient";
+            CmdType = CommandType.Text;
+
+            this.SaveData();
+        }
+
+        public bool UpdateExaminationDate(int actorID, DateTime newDate, bool setDateToNull)
+        {
+            return UpdatePatientValue("PatientActor", "ExaminationDate", actorID, setDateToNull ? (object)DBNull.Value : newDate);
+        }
+
+        public bool UpdateOPGDate(int actorID, DateTime newDate, bool setDateToNull)
+        {
+            return UpdatePatientValue("PatientActor", "OPGDate", actorID, setDateToNull ? (object)DBNull.Value : newDate);
+        }
+
+        public bool UpdateXRayDate(int actorID, DateTime newDate, bool setDateToNull)
+        {
+            return UpdatePatientValue("PatientActor", "XRayDate", actorID, setDateToNull ? (object)DBNull.Value : newDate);
+        }
+
+        public bool UpdateBWDate(int actorID, DateTime newDate, bool setDateToNull)
+        {
+            return UpdatePatientValue("PatientActor", "BWDate", actorID, setDateToNull ? (object)DBNull.Value : newDate);
+        }
+
+        /// <summary>
+        /// Marks that the patient is not called because of a delay (journal code 6101).
+        /// </summary>
+        public void UpdatePatientActorNotCalledByDelay(int actorID)
+        {
+            UpdatePatientValue("PatientActor", "NotCalledByDelay", actorID, true);
+        }
+
+        /// <summary>
+        /// Marks that the patient is not called because of a plan (journal code 6201).
+        /// </summary>
+        public void UpdatePatientActorNotCalledByPlan(int actorID)
+        {
+            UpdatePatientValue("PatientActor", "NotCalledByPlan", actorID, true);
+        }
+
+        /// <summary>
+        /// The impression tray sizes of the patient: the one Impression row of the patient is
+        /// updated, or added when it has none.
+        /// </summary>
+        public bool UpdateImpressionTray(int actorID, string trayValueLower, string trayValueUpper)
+        {
+            updateParams = new SqlParameter[3];
+            updateParams[0] = new SqlParameter("@PatientID", actorID);
+            updateParams[1] = new SqlParameter("@ImpressionTrayLower", SqlDbType.Char, 1) { Value = (object)trayValueLower ?? DBNull.Value };
+            updateParams[2] = new SqlParameter("@ImpressionTrayUpper", SqlDbType.Char, 1) { Value = (object)trayValueUpper ?? DBNull.Value };
+            InsertString = "";
+            UpdateString = "IF EXISTS (SELECT PatientID FROM Impression WHERE PatientID = @PatientID) " + Environment.NewLine;
+            UpdateString += "UPDATE Impression SET ImpressionTrayLower = @ImpressionTrayLower, ImpressionTrayUpper = @ImpressionTrayUpper WHERE PatientID = @PatientID " + Environment.NewLine;
+            UpdateString += "ELSE " + Environment.NewLine;
+            UpdateString += "INSERT INTO Impression (PatientID, ImpressionTrayLower, ImpressionTrayUpper) VALUES (@PatientID, @ImpressionTrayLower, @ImpressionTrayUpper)";
+            DeleteString = "";
+            SourceTable = "Impression";
+            CmdType = CommandType.Text;
+
+            return (this.SaveData() != 0);
+        }
+
+        /// <summary>
+        /// The patient class (ePatientClass: Normal, Patient100, FK, Child ...) of the country
+        /// table, through the Patient view.
+        /// </summary>
+        public bool UpdatePatientClass(int actorID, short patientClass)
+        {
+            return UpdatePatientValue("Patient", "PatientClass", actorID, patientClass);
+        }
+
+        /// <summary>
+        /// The free dentistry of a business now reaches the given age (24) or stops one year
+        /// before it (23): the patients of the business who turn 24 this year move from
+        /// ePatientClass.Normal to ePatientClass.Child, or back. Age is counted by birth year, as
+        /// the upgrade steps that class children do.
+        /// </summary>
+        public void ChangePatientClassBetweenNormalAndFreeDentistryForPatientAge24(int age, int businessId)
+        {
+            bool toFreeDentistry = age >= 24;
+            updateParams = new SqlParameter[4];
+            updateParams[0] = new SqlParameter("@NewClass", (short)(toFreeDentistry ? OPUS.Main.ePatientClass.Child : OPUS.Main.ePatientClass.Normal));
+            updateParams[1] = new SqlParameter("@OldClass", (short)(toFreeDentistry ? OPUS.Main.ePatientClass.Normal : OPUS.Main.ePatientClass.Child));
+            updateParams[2] = new SqlParameter("@BusinessID", businessId);
+            updateParams[3] = new SqlParameter("@Age", 24);
+            InsertString = "";
+            UpdateString = "UPDATE Patient SET PatientClass = @NewClass WHERE PatientClass = @OldClass AND RespBusiness_ID = @BusinessID AND YEAR(GETDATE()) - YEAR(BirthDate) = @Age";
+            DeleteString = "";
+            SourceTable = "Patient";
+            CmdType = CommandType.Text;
+
+            this.SaveData();
+        }
+
+        public bool UpdateBoxNumber(int actorID, string boxNo)
+        {
+            return UpdatePatientValue("PatientActor", "BoxNo", actorID, (object)boxNo ?? DBNull.Value);
+        }
+
+        public bool UpdateLastCariesRisk(int actorID, short risk)
+        {
+            return UpdatePatientValue("PatientActor", "LastCariesRisk", actorID, risk);
+        }
+
+        public bool UpdateLastParodontitisRisk(int actorID, short risk)
+        {
+            return UpdatePatientValue("PatientActor", "LastParodontitisRisk", actorID, risk);
+        }
+
+        public bool UpdateLastTechnicalRisk(int actorID, short risk)
+        {
+            return UpdatePatientValue("PatientActor", "LastTechnicalRisk", actorID, risk);
+        }
+
+        public bool UpdateLastGeneralRisk(int actorID, short risk)
+        {
+            return UpdatePatientValue("PatientActor", "LastGeneralRisk", actorID, risk);
+        }
+
+        /// <summary>
+        /// LastSubscriptionRisk of the Swedish patient table, through the Patient view (as upgrade
+        /// 1638 writes it).
+        /// </summary>
+        public bool UpdateLastSubscriptionRisk(int actorID, short risk)
+        {
+            return UpdatePatientValue("Patient", "LastSubscriptionRisk", actorID, risk);
+        }
+
+        /// <summary>
+        /// Deletes the patient by ID through the DeletePatient procedure, with the row version
+        /// the patient has now. False when there is no such patient or nothing was deleted.
+        /// </summary>
+        public bool DeletePatient(int patientID)
+        {
+            SqlCommand command = new SqlCommand("SELECT TS_MainActor FROM Patient WHERE ActorID = @PatientID");
+            command.Parameters.Add(new SqlParameter("@PatientID", patientID));
+            object rowVersion = ExecuteSQLScalar(ref command);
+            if (rowVersion == null || rowVersion == DBNull.Value)
+            {
+                return false;
+            }
+
+            deleteParams = new SqlParameter[2];
+            deleteParams[0] = new SqlParameter("@PatientID", patientID);
+            deleteParams[1] = new SqlParameter("@TS_Patient", SqlDbType.Timestamp) { Value = rowVersion };
+            InsertString = "";
+            UpdateString = "";
+            DeleteString = "DeletePatient";
+            SourceTable = "Patient";
+            CmdType = CommandType.StoredProcedure;
+
+            return (this.SaveData() != 0);
+        }
+
+        /// <summary>
+        /// Sets one column of one patient (table and column are fixed by the callers above).
+        /// </summary>
+        private bool UpdatePatientValue(string table, string column, int actorID, object value)
+        {
+            updateParams = new SqlParameter[2];
+            updateParams[0] = new SqlParameter("@ActorID", actorID);
+            updateParams[1] = new SqlParameter("@Value", value);
+            InsertString = "";
+            UpdateString = "UPDATE " + table + " SET " + column + " = @Value WHERE ActorID = @ActorID";
+            DeleteString = "";
+            SourceTable = table;
+            CmdType = CommandType.Text;
+
+            return (this.SaveData() != 0);
+        }
+
+        #endregion
     }
 }
