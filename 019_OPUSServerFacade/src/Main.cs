@@ -16,7 +16,7 @@ using OPUS.BusinessLogic.Entities;
 
 namespace OPUS.Server.Facade
 {
-    public class Main : Base
+    public partial class Main : Base
     {
         #region Constructor
         /// <summary>
@@ -712,22 +712,6 @@ namespace OPUS.Server.Facade
         }
 
 
-        /// <summary>
-        /// Converts the classic bin to rome license.
-        /// </summary>
-        /// <param name="oldBinFilePathName">Name of the old bin file path.</param>
-        /// <returns></returns>
-        public string ConvertClassicBinToRomeLicense(string oldBinFilePathName)
-        {
-            try
-            {
-                return new OPUS.DataAccess.DBManager(this.loginInfo).ConvertClassicBinToRomeLicense(oldBinFilePathName);
-            }
-            catch
-            {
-                return "";
-            }
-        }
 
             /// <summary>
             /// Checks the DB.
@@ -764,77 +748,6 @@ namespace OPUS.Server.Facade
                 }
             }
 
-            /// <summary>
-            /// Gets the export data.
-            /// </summary>
-            /// <param name="actors">The actors.</param>
-            /// <param name="employees">The employees.</param>
-            /// <param name="businesses">The businesses.</param>
-            /// <param name="journal">if set to <c>true</c> [journal].</param>
-            /// <param name="health">if set to <c>true</c> [health].</param>
-            /// <param name="recall">if set to <c>true</c> [recall].</param>
-            /// <param name="progressInfo">The progress info.</param>
-            /// <returns></returns>
-            public DataSet GetExportData(List<int> actors, List<int> employees, List<int> businesses, bool journal, bool health, bool recall, bool booking, WriteProgressInfo progressInfo)
-            {
-                try
-                {
-                    return new OPUS.DataAccess.DBManager(this.LoginInfo).getExportData(actors, employees, businesses, journal, health, recall, booking, progressInfo);
-                }
-                catch (Exception ex)
-                {
-                    throw ex; //just throw...
-                }
-            }
-
-            /// <summary>
-            /// Gets the export data.
-            /// </summary>
-            /// <param name="actorID">The actor ID.</param>
-            /// <param name="journal">if set to <c>true</c> [journal].</param>
-            /// <param name="health">if set to <c>true</c> [health].</param>
-            /// <param name="recall">if set to <c>true</c> [recall].</param>
-            /// <returns></returns>
-            public DataSet GetExportData(int actorID, bool journal, bool health, bool recall)
-            {
-                try
-                {
-                    return new OPUS.DataAccess.DBManager(this.LoginInfo).getExportData(actorID, journal, health, recall);
-                }
-                catch (Exception ex)
-                {
-                    throw ex; //just throw...
-                }
-            }
-
-            /// <summary>
-            /// Imports the data.
-            /// </summary>
-            /// <param name="newRecallEmployeeID">The new recall employee ID.</param>
-            /// <param name="actorstring">The actorstring.</param>
-            /// <param name="dsToImport">The ds to import.</param>
-            /// <param name="newEmployeeID">The new employee ID.</param>
-            /// <param name="newBusinessID">The new business ID.</param>
-            /// <param name="appVer">The app ver.</param>
-            /// <param name="build">The build.</param>
-            /// <param name="userID">The user ID.</param>
-            /// <param name="healthData">if set to <c>true</c> [health data].</param>
-            /// <param name="journalData">if set to <c>true</c> [journal data].</param>
-            /// <param name="recallData">if set to <c>true</c> [recall data].</param>
-            /// <param name="progressInfo">The progress info.</param>
-            /// <param name="importError">if set to <c>true</c> [import error].</param>
-            /// <returns></returns>
-            public DataSet ImportData(int newRecallEmployeeID, string actorstring, DataSet dsToImport, int newEmployeeID, int newBusinessID, string appVer, OpusBuild build, int userID, bool healthData, bool journalData, bool recallData, bool bookingData, bool preserveCustomerNo, WriteProgressInfo progressInfo, ref bool importError)
-            {
-                try
-                {
-                    return new OPUS.DataAccess.DBManager(appVer, build, this.LoginInfo).ImportData(newRecallEmployeeID, actorstring, dsToImport, newEmployeeID, newBusinessID, userID, healthData, journalData, recallData, bookingData, preserveCustomerNo, progressInfo, ref importError);
-                }
-                catch (Exception ex)
-                {
-                    throw ex; //just throw...
-                }
-            }
 
             /// <summary>
             /// Checks the backup.
@@ -6592,106 +6505,6 @@ namespace OPUS.Server.Facade
         #region Utility
 
             #region Special Function
-            /// <summary>
-            /// Run specific delete in specific category
-            /// </summary>
-            /// <param name="category">Category of special function</param>
-            /// <param name="deleteOption">Specfic delete option within category</param>
-            /// <returns>True (default) if delete (either normal delete or accelerated) run completed ok; otherwise false.</returns>
-            public bool SpecialFunctionDelete(eSpecialFunctionCategory category, eSpecialFunctionDeleteOption deleteOption)
-            {
-                try
-                {
-                    return new SupplyServices() { LoginInfo = this.loginInfo }.SpecialFunctionDelete(category, deleteOption);
-                }
-                catch (Exception ex)
-                {
-                    this.HandleError(ex);
-                    return false;
-                }
-            }
-
-            /// <summary>
-            /// Run specific update in specific category
-            /// </summary>
-            /// <param name="category">Category of special function</param>
-            /// <param name="opusBuild">OpusBuild (including version) to update</param>
-            /// <returns>True (default) if update ok; otherwise false.</returns>
-            public bool SpecialFunctionUpdate(eSpecialFunctionCategory category, OpusBuild opusBuild)
-            {
-                try
-                {
-                    return new SupplyServices() { LoginInfo = this.loginInfo }.SpecialFunctionUpdate(category, opusBuild);                
-                }
-                catch (Exception ex)
-                {
-                    this.HandleError(ex);
-                    return false;
-                }
-            }
-
-            /// <summary>
-            /// Run specific update in specific category
-            /// DataSet input from client
-            /// </summary>
-            /// <param name="category">Category of special function</param>
-            /// <param name="ds">DataSet to save input from client to source</param>           
-            /// <returns>True (default) if update ok; otherwise false.</returns>
-            public bool SpecialFunctionUpdate(eSpecialFunctionCategory category, DataSet ds)
-            {
-                try
-                {
-                    return new SupplyServices() { LoginInfo = this.loginInfo }.SpecialFunctionUpdate(category, ds);
-                }
-                catch (Exception ex)
-                {
-                    this.HandleError(ex);
-                    return false;
-                }
-            }
-
-            /// <summary>
-            /// Run specific update in specific category
-            /// With update option
-            /// </summary>
-            /// <param name="category">Category of special function</param>
-            /// <param name="opusBuild">OpusBuild (including version) to update</param>
-            /// <param name="updateOption">Specfic update option within category</param>
-            /// <returns>True (default) if update ok; otherwise false.</returns>
-            public bool SpecialFunctionUpdate(eSpecialFunctionCategory category, OpusBuild opusBuild, eSpecialFunctionUpdateOption updateOption)
-            {
-                try
-                {
-                    return new SupplyServices() { LoginInfo = this.loginInfo }.SpecialFunctionUpdate(category, opusBuild,  updateOption);
-                }
-                catch (Exception ex)
-                {
-                    this.HandleError(ex);
-                    return false;
-                }
-            }
-
-            /// <summary>
-            /// Run specific update in specific category
-            /// With update option
-            /// DataSet input from client
-            /// </summary>
-            /// <param name="category">Category of special function</param>
-            /// <param name="ds">DataSet to save input from client to source</param>
-            /// <param name="updateOption">Specfic update option within category</param>        
-            /// <returns>True (default) if update ok; otherwise false.</returns>
-            public bool SpecialFunctionUpdate(eSpecialFunctionCategory category, DataSet ds, eSpecialFunctionUpdateOption updateOption)
-            {
-                try
-                {
-                    return new SupplyServices() { LoginInfo = this.loginInfo }.SpecialFunctionUpdate(category, ds, updateOption);
-                }
-                catch (Exception ex)
-                {
-                    this.HandleError(ex);
-                    return false;
-                }
-            }
 
 
             #endregion Special Function
