@@ -74,7 +74,7 @@ namespace OPUS.UI.Components
 
             // Only the milk style replaces the mask picture, loading the bitmap from
             // GetMilkBitmap. The permanent style keeps whatever image PictureBox2 already holds.
-            if (graphicsviewstyle == GraphicsViewStyle.Permanent)
+            if (graphicsviewstyle == GraphicsViewStyle.Show32)
             {
                 _isMilkTeeth = false;
             }

@@ -80,6 +80,9 @@ namespace OPUS.Main
         BE = 0x0400,
         ES = 0x0800,
         HK = 0x1000,
+        // Editions whose agenesia mark 008's AgenesiaSurface labels "AG" (EPJ) and "AP" (FMK).
+        EPJ = 0x2000,
+        FMK = 0x4000,
         /// <summary>
         /// Added to the build of internal installations, outside General.
         /// </summary>

@@ -81,6 +81,17 @@ namespace OPUS.BusinessLogic.Enums
         SCP2 = 262188,
         SCPStart = 262189,
         eFlerflade = 262190,
-        eTyggefladningerFlerflade = 262191
+        eTyggefladningerFlerflade = 262191,
+        // 008's chart builds the split molar crowns (halves a and b of 16-18 and 46-48) and OverNumberedSurface's
+        // second box with these; they follow the last value.
+        SCB1Start = 262192,
+        SCB2Start = 262193,
+        SCM1Start = 262194,
+        SCM2Start = 262195,
+        SCO1Start = 262196,
+        SCO2Start = 262197,
+        SCP1Start = 262198,
+        SCP2Start = 262199,
+        SårtyggeFlad = 262200
     }
 }
