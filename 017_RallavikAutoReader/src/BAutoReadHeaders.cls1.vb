@@ -271,7 +271,7 @@ ErrorDispatch:
 
                 db.RegisterPayments(lngFileIdentity, autoRead, interestInvoices)
 
-                If IsMessageService() Then
+                If IsMessageService Then
                     WriteAuditLogForMessageService(objHeaders.FileNo)
                 End If
 

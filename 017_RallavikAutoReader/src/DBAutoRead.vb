@@ -526,13 +526,13 @@ Public Class DBAutoRead
     End Function
 
     ''' <summary>
-    ''' Fills lngNo and intNoX from fixed positions of the OCR, chosen by RallavikLang. For other
-    ''' RallavikLang values both keep the caller's values. Val gives 0 for text that does not start
+    ''' Fills lngNo and intNoX from fixed positions of the OCR, chosen by OpusLang. For other
+    ''' OpusLang values both keep the caller's values. Val gives 0 for text that does not start
     ''' with digits.
     ''' </summary>
     Private Sub GetInfoFromOCR(ByVal strOCR As String, ByRef lngNo As Integer, ByRef intNoX As Short)
 
-        Select Case RallavikLang
+        Select Case OpusLang
 
             Case 0
                 ' Shorter references yield No 0 and NoX 0, and FoundInPaymentTable then searches
@@ -572,8 +572,8 @@ Public Class DBAutoRead
 
     ''' <summary>
     ''' Returns open invoices that have an OCR and RestBel &gt; 0, newest Dato first, as a
-    ''' disconnected recordset; intTop 0 means no limit. RallavikLang 1 and 2 exclude Type 1, and 2
-    ''' also filters on Konto. No query is built for other RallavikLang values.
+    ''' disconnected recordset; intTop 0 means no limit. OpusLang 1 and 2 exclude Type 1, and 2
+    ''' also filters on Konto. No query is built for other OpusLang values.
     ''' </summary>
     Public Function GetRecordForOutputToFile(ByVal lngCreditorNr As Integer, ByVal intTop As Short) As Recordset
 
@@ -587,7 +587,7 @@ Public Class DBAutoRead
         ' below.
         rsOutputToFile.CursorLocation = 3
 
-        Select Case RallavikLang
+        Select Case OpusLang
 
             Case 0
 
@@ -1005,9 +1005,9 @@ ErrorHandler:
 
                 End If
 
-                ' Under RallavikLang 0, Kode 32000 or 32001 restores the invoice balance the same
+                ' Under OpusLang 0, Kode 32000 or 32001 restores the invoice balance the same
                 ' way. Without an invoice, the original entry is marked Fakturert instead.
-                If RallavikLang = 0 And (Org_kode = 32001 Or Org_kode = 32000) Then
+                If OpusLang = 0 And (Org_kode = 32001 Or Org_kode = 32000) Then
 
                     If varFaktID > 0 Then
 
@@ -1061,8 +1061,8 @@ ErrorHandler:
 
                 End Select
 
-                ' Puts 32000 and 32001 back under RallavikLang 0 after the mapping above.
-                If RallavikLang = 0 And (Org_kode = 32001 Or Org_kode = 32000) Then
+                ' Puts 32000 and 32001 back under OpusLang 0 after the mapping above.
+                If OpusLang = 0 And (Org_kode = 32001 Or Org_kode = 32000) Then
 
                     rsData.Fields("kode").Value = Org_kode
 
@@ -1088,7 +1088,7 @@ ErrorHandler:
 
 
                 ' This is keyed on the original's kode as rewritten above. So 32000 and 32001 fall
-                ' to 24100 here and are set back further down for RallavikLang 0.
+                ' to 24100 here and are set back further down for OpusLang 0.
                 Select Case rsData.Fields("kode").Value
 
                     Case 27500, 2500
@@ -1137,7 +1137,7 @@ ErrorHandler:
                 rsData2.Fields("Garanti").Value = rsData.Fields("Garanti").Value
                 rsData2.Fields("Fordeling").Value = rsData.Fields("Fordeling").Value
 
-                If RallavikLang = 0 And (Org_kode = 32001 Or Org_kode = 32000) Then
+                If OpusLang = 0 And (Org_kode = 32001 Or Org_kode = 32000) Then
 
                     If varFaktID > 0 Then rsData2.Fields("FaktID").Value = varFaktID
                     rsData2.Fields("Fakturert").Value = True
@@ -1187,8 +1187,8 @@ ErrorHandler:
                 rsIdent = Nothing
                 AdoCon.CommitTrans()
 
-                If RallavikLang = 2 Then
-                    ' RallavikLang 2 copies the original's DKdanmarkJournal rows to the reversal
+                If OpusLang = 2 Then
+                    ' OpusLang 2 copies the original's DKdanmarkJournal rows to the reversal
                     ' with CorrectionCode 1.
                     strText = "Insert into DKdanmarkJournal (Journal_ID,MeasureID,DebitingType,NewMember,CorrectionCode) Select " & rsData2.Fields("ID").Value & ",MeasureID,DebitingType,NewMember,1 from DKdanmarkJournal where Journal_ID = " & rsData.Fields("ID").Value
 

@@ -1,4 +1,4 @@
-Imports Rallavik.BusinessLogic
+Imports OPUS.BusinessLogic
 
 Public Class GeneralAutoReader
 
@@ -8,10 +8,10 @@ Public Class GeneralAutoReader
     ''' </summary>
     Private Function GetNewRemitFiles() As List(Of Entities.RemitFile)
         Dim remitFiles As New List(Of Entities.RemitFile)
-        Dim dbTransAction As System.Data.SqlClient.SqlTransaction = Rallavik.BusinessLogic.Facade.Connection.StartTransaction
+        Dim dbTransAction As System.Data.SqlClient.SqlTransaction = OPUS.BusinessLogic.Facade.Connection.StartTransaction
 
         Try
-            Dim ds As DataSet = Rallavik.BusinessLogic.Facade.Economy.InvoiceExport.GetNewRemitFiles(dbTransAction)
+            Dim ds As DataSet = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetNewRemitFiles(dbTransAction)
             ' Committed before the rows are read, so the transaction covers only the query.
             dbTransAction.Commit()
             Dim row As DataRow = ds.Tables(0).AsEnumerable().FirstOrDefault()
@@ -43,7 +43,7 @@ Public Class GeneralAutoReader
                 Dim remitFile As Entities.RemitFile = remitFiles(0)
                 AutoReadFileInBackground("", "AutoRead", remitFile, autoReadSettings)
 
-                Rallavik.BusinessLogic.Facade.Economy.InvoiceExport.SetRemitFileStatus(remitFile)
+                OPUS.BusinessLogic.Facade.Economy.InvoiceExport.SetRemitFileStatus(remitFile)
 
             Catch ex As Exception
                 'Do nothing

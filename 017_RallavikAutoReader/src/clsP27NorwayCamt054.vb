@@ -2,8 +2,7 @@ Imports System.Xml.Serialization
 
 ''' <summary>
 ''' This follows the Swedish notification layout, with these differences: Ustrd and AdrLine repeat,
-''' CdtNoteAmt is added, and the booking date field is named i. Reading a file with the other type
-''' set leaves the booking date at its default, because the Dt fields differ.
+''' and CdtNoteAmt is added.
 ''' </summary>
 Public Class clsP27NorwayCamt054
 
@@ -42,10 +41,10 @@ Public Class clsP27NorwayCamt054
     End Class
 
     ''' <summary>
-    ''' Read from a child element named i. When that element is absent the date stays Date.MinValue.
+    ''' Read from the Dt child element. When that element is absent the date stays Date.MinValue.
     ''' </summary>
     Public Class Dt
-        Public i As Date
+        Public Dt As Date
     End Class
 
     Public Class NtryDtls

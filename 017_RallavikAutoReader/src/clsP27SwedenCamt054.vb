@@ -52,10 +52,10 @@ Public Class clsP27SwedenCamt054
     End Class
 
     ''' <summary>
-    ''' The booking date is read from a child element named h, and the field name must match it
-    ''' exactly.
+    ''' The booking date is read from the Dt child element.
     ''' </summary>
     Public Class Dt
+        <XmlElement("Dt")>
         Public h As Date
     End Class
 

@@ -443,14 +443,14 @@ ErrorHandler:
         Try
 
             ' The status is written only once SaveData has assigned a file ID greater than 0.
-            If Not _currentObjHeaders Is Nothing AndAlso _currentObjHeaders.InvoicePaymentFileID() > 0 Then
-                Dim autoReadAccessor As New BusinessLogic.DA.ADO.AutoReadAccessor()
+            If Not _currentObjHeaders Is Nothing AndAlso _currentObjHeaders.InvoicePaymentFileID > 0 Then
+                Dim autoReadAccessor As New OPUS.BusinessLogic.DA.ADO.AutoReadAccessor()
                 autoReadAccessor.UpdateInvoicePaymentFile(_currentObjHeaders.InvoicePaymentFileID, _currentObjHeaders.FileName, _currentObjHeaders.ReadStatus, _currentObjHeaders.StatusType)
             End If
         Catch ex As Exception
             ' In background mode a failed status update is swallowed, so the read still returns
             ' its result.
-            If Not BackgroundMode() Then
+            If Not BackgroundMode Then
 
                 VisErr(ex, "UpdateFileStatus")
 

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports OPUS.BusinessLogic.DA
 
-Public Module modDividePayment
+Partial Public Module modDividePayment
 
 
     ''' <summary>

@@ -1,5 +1,5 @@
 Imports Rallavik.BusinessLogic
-Imports Rallavik.BusinessLogic.DA
+Imports OPUS.BusinessLogic.DA
 Imports ADODB
 
 Partial Public Module modDividePayment

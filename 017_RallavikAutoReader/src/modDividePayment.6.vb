@@ -409,7 +409,7 @@ NewHon:
             If Not Kode = 32004 And _
                Not Kode = 32000 And Not Kode = 32001 Then 'No FK if this is a regress/proposed regress
 
-                If (OpusLang = BL.language.Swedish Or OpusLang = BL.language.Finnish) And dblOpenHon <> 0 _
+                If (OpusLang = OpusLanguage.Swedish Or OpusLang = OpusLanguage.Finnish) And dblOpenHon <> 0 _
                             And Counter <> 6 Then
                     'Add "Or Counter = 7" if this should be done only for J18. But NOT!!
                     Counter = 6

@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.IO
 Imports System.Xml
 Imports System.Xml.Serialization
-Imports Rallavik.BusinessLogic
+Imports OPUS.BusinessLogic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 
@@ -40,7 +40,7 @@ Public Module modP27
     ''' False.
     ''' </summary>
     Public Function GetP27Info(ByVal objHeaders As BAutoReadHeaders, ByVal xml As XmlDocument, ByVal opusLanguage As Integer) As Boolean
-        objHeaders.System_Renamed = Rallavik.BusinessLogic.Enums.AutoReadSystemType.P27
+        objHeaders.System_Renamed = OPUS.BusinessLogic.Enums.AutoReadSystemType.P27
         objHeaders.FileReadDate = VB6.Format(Now, UpgradeSupport.GLBDateFormat)
         Try
 
@@ -58,11 +58,11 @@ Public Module modP27
             Else
                 Select Case opusLanguage
                     'Norway
-                    Case BusinessLogic.Enums.OpusLanguage.No
+                    Case OPUS.BusinessLogic.Enums.OpusLanguage.No
                         ' Norway accepts only the camt.054.001.02 namespace; any other version is
                         ' reported as an import error.
                         If Not xml.DocumentElement.NamespaceURI.Contains("camt.054.001.02") Then
-                            modAutoReader.DisplayErrorMessage(UpgradeSupport.LoadResString(11001), True, Rallavik.BusinessLogic.Enums.AutoReadStatusType.FeilVedImport)
+                            modAutoReader.DisplayErrorMessage(UpgradeSupport.LoadResString(11001), True, OPUS.BusinessLogic.Enums.AutoReadStatusType.FeilVedImport)
                             Return False
                         End If
 
@@ -73,7 +73,7 @@ Public Module modP27
                         Return modP27Norway.ProcessP27File(objHeaders, p27File_CAMT054)
 
                         'Sweden
-                    Case BusinessLogic.Enums.OpusLanguage.Sv
+                    Case OPUS.BusinessLogic.Enums.OpusLanguage.Sv
                         Dim p27File_CAMT054 As New clsP27SwedenCamt054.P27Camt054
                         p27File_CAMT054 = GetP27File(Of clsP27SwedenCamt054.P27Camt054)(xml)
                         objHeaders.FileNo = p27File_CAMT054.BkToCstmrDbtCdtNtfctn.GrpHdr.MsgId
@@ -84,13 +84,13 @@ Public Module modP27
                             ' "cred" both pass.
                             Dim addtlInf As String = p27File_CAMT054.BkToCstmrDbtCdtNtfctn.GrpHdr.AddtlInf.Replace("/", "").Trim()
                             If Not addtlInf.ToUpper() = "CRED" Then
-                                modAutoReader.DisplayErrorMessage(UpgradeSupport.LoadResString(11000), True, BusinessLogic.Enums.AutoReadStatusType.FeilVedImport)
+                                modAutoReader.DisplayErrorMessage(UpgradeSupport.LoadResString(11000), True, OPUS.BusinessLogic.Enums.AutoReadStatusType.FeilVedImport)
                                 Return False
                             End If
 
                             Return modP27Sweden.ProcessP27File(objHeaders, p27File_CAMT054)
                         Else
-                            modAutoReader.DisplayErrorMessage(UpgradeSupport.LoadResString(11001), True, BusinessLogic.Enums.AutoReadStatusType.FeilVedImport)
+                            modAutoReader.DisplayErrorMessage(UpgradeSupport.LoadResString(11001), True, OPUS.BusinessLogic.Enums.AutoReadStatusType.FeilVedImport)
                             Return False
                         End If
 

@@ -38,7 +38,7 @@ Public Module modP27Ocr
                     ' Default text code 2200. For Swedish files, clearing numbers 9500 or 9960 or
                     ' a BBAN account give 2300, but clearing 9900 always keeps 2200.
                     textcode = 2200
-                    If opusLanguage = BusinessLogic.Enums.OpusLanguage.Sv Then
+                    If opusLanguage = OPUS.BusinessLogic.Enums.OpusLanguage.Sv Then
                         bankCode = cdtTrfTxInf.CdtrAgt.FinInstnId.ClrSysMmbId.MmbId
                         accountType = cdtTrfTxInf.CdtrAcct.Id.Othr.SchmeNm.Cd
                         accountType2 = cdtTrfTxInf.CdtrAcct.Id.Othr.SchmeNm.Prtry
@@ -57,7 +57,7 @@ Public Module modP27Ocr
                     ' always clears the flag.
                     isSepa = svcLvl = "NURG"
 
-                    If opusLanguage = BusinessLogic.Enums.OpusLanguage.Fi Then
+                    If opusLanguage = OPUS.BusinessLogic.Enums.OpusLanguage.Fi Then
                         isSepa = svcLvl = "SEPA"
                     End If
                     If String.IsNullOrEmpty(strVoucherNo) Then isSepa = False
@@ -71,7 +71,7 @@ Public Module modP27Ocr
         Next
 
         If isNotOCR Then
-            modAutoReader.DisplayErrorMessage("Wrong type of the p27 payment info, not OCR file", True, BusinessLogic.Enums.AutoReadStatusType.FeilVedImport)
+            modAutoReader.DisplayErrorMessage("Wrong type of the p27 payment info, not OCR file", True, OPUS.BusinessLogic.Enums.AutoReadStatusType.FeilVedImport)
         End If
 
         Return True

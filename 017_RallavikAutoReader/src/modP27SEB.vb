@@ -25,7 +25,7 @@ Public Module modP27SEB
 
         For Each Report As Rallavik.AutoReader.clsP27SEBCamt054.Ntfctn In p27File.BkToCstmrDbtCdtNtfctn.Ntfctn
             objHeader = New Rallavik.AutoReader.BAutoReadHeader
-            objHeader.FileSectionType = BAutoReadFileSectionType.Report
+            objHeader.FileSectionType = BAutoReadHeader.AutoReadFileSectionType.Report
 
             For Each Ntry As Rallavik.AutoReader.clsP27SEBCamt054.Ntry In Report.Ntry
                 ' BookgDt is not created with New, so every entry must carry a booking date.

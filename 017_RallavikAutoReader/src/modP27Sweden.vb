@@ -13,7 +13,7 @@ Public Module modP27Sweden
 
         For Each Ntfctn In p27File.BkToCstmrDbtCdtNtfctn.Ntfctn
             Dim objHeader As New BAutoReadHeader
-            objHeader.FileSectionType = BAutoReadHeader.FileSectionTypes.DETAILS
+            objHeader.FileSectionType = BAutoReadHeader.AutoReadFileSectionType.DETAILS
             For Each Ntry In Ntfctn.Ntry
                 ' Every entry must carry BookgDt, because that field is not created by default.
                 Dim dtDate As Date = Ntry.BookgDt.h

@@ -1,4 +1,4 @@
-// Written from its callers (Facade.Economy, KelaController): the economy functions of the
+// Written from its callers (Facade.Economy, KelaController, 017's GeneralAutoReader): the economy functions of the
 // business layer that the program calls.
 using System.Collections.Generic;
 using System.Data.SqlClient;
@@ -8,6 +8,18 @@ namespace OPUS.BusinessLogic.Controllers
 {
     public class EconomyController
     {
+        private InvoiceExportController _invoiceExport;
+
+        public InvoiceExportController InvoiceExport
+        {
+            get
+            {
+                if (_invoiceExport == null)
+                    _invoiceExport = new InvoiceExportController();
+                return _invoiceExport;
+            }
+        }
+
         /// <summary>
         /// The OCR reference of the invoice (Betaling) with the given id; empty when it has none.
         /// </summary>
