@@ -1,5 +1,4 @@
 using Rallavik.BusinessLogic.Helpers;
-using OPUS.BusinessLogic.Globals;
 using OPUS.BusinessLogic.ServiceContracts;
 using System.ServiceModel;
 

@@ -1,6 +1,4 @@
 using Rallavik.BusinessLogic.Helpers;
-using OPUS.BusinessLogic.Logic;
-using OPUS.BusinessLogic.ServiceContracts.Messaging;
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
@@ -8,8 +6,6 @@ using System.Linq;
 using System.Xml.Linq;
 using System.IO;
 using System.Data;
-using OPUS.BusinessLogic.Globals;
-using OPUS.BusinessLogic.Message;
 using Rallavik.AutoReader;
 
 namespace Rallavik.MessageService {

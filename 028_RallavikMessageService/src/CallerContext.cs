@@ -1,6 +1,5 @@
 using OPUS.BusinessLogic.Attributes;
 using Rallavik.BusinessLogic.Helpers;
-using OPUS.BusinessLogic.Globals;
 using System.Security.Principal;
 
 namespace Rallavik.MessageService {

@@ -19,9 +19,9 @@ using OPUS.BusinessLogic.DataContracts;
 using OPUS.BusinessLogic.EventArg;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.General;
-using OPUS.AutoReader;
+using Rallavik.AutoReader;
 
 using OPUS.BusinessLogic.DataContracts.OnlineBooking;
 using System.Data;

@@ -10,7 +10,7 @@ using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.DataContracts;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.BusinessLogic.Helpers;
 using Rallavik.BusinessLogic.Helpers;
 using Rallavik.MessageService.Properties;
@@ -91,7 +91,7 @@ namespace Rallavik.MessageService
 
                     // When this is false, no recipient IDs are registered, so recipient lookups
                     // succeed only for AppRec entries added later.
-                    if (Settings.Default.HasMultipleDatabases)
+                    if (Properties.Settings.Default.HasMultipleDatabases)
                     {
                         _logger.Info("Loading Recipient-ids for target system: " + MaskedPassword(connectionStr));
                         List<string> validIds = Recipients.GetValidRecipientIds(connectionStr);

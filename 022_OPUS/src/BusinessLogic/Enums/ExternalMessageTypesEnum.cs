@@ -1,5 +1,5 @@
 // Written from its callers: the members are those the code uses; the numbering follows first use.
-namespace OPUS.BusinessLogic
+namespace OPUS.BusinessLogic.Enums
 {
     public enum ExternalMessageTypesEnum
     {
