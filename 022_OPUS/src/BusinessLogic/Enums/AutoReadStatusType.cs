@@ -1,21 +1,22 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// Written from its callers: the members are those the code uses.
 // The status of a read payment file (InvoicePaymentFile.StatusType). 017's auto reader names it in
 // two forms: the numbered names carry their value (_0_Unknown, _3_Success_Warning, _4_Error,
-// _5_Error); Ok, OkWithWarning/Warnings, FeilVedImport (import error) and Failed/Error1 (system
-// error) are the same statuses under their other names.
+// _5_Error); Ok is 1 (070's OpusUpdate sets 1 on files whose ReadStatus says the read succeeded),
+// OkWithWarning/Warnings 2 (AutoReadAccessor leaves files with 1 or 2 as they are), and
+// FeilVedImport, Failed and Error1 are the error status.
 namespace OPUS.BusinessLogic.Enums
 {
     public enum AutoReadStatusType
     {
         _0_Unknown = 0,
-        Ok = 2,
+        Ok = 1,
+        OkWithWarning = 2,
+        Warnings = 2,
         _3_Success_Warning = 3,
-        OkWithWarning = 3,
-        Warnings = 3,
         _4_Error = 4,
         FeilVedImport = 4,
+        Failed = 4,
+        Error1 = 4,
         _5_Error = 5,
-        Failed = 5,
-        Error1 = 5,
     }
 }
