@@ -7,7 +7,7 @@ using System.Windows.Forms;
 
 namespace OPUS.WebService
 {
-    public class MainWebService : OPUS.WebService.BaseServer
+    public partial class MainWebService : OPUS.WebService.BaseServer
     {
         public MainWebService() { }
 
@@ -363,16 +363,6 @@ namespace OPUS.WebService
             return mainFacade.SaveUserGroup(dataSet);
         }
 
-        public System.Data.DataSet ImportData(int newRecallEmployeeID, string actorstring, System.Data.DataSet dsToImport, int newEmployeeID,
-            int newBusinessID, string appVer, OPUS.Main.OpusBuild build, int userID, bool healthData, bool journalData, bool recallData, bool bookingData,
-            bool preserveCustomerNo, OPUS.General.OpusDelegates.WriteProgressInfo progressInfo, ref bool importError)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.ImportData(newRecallEmployeeID, actorstring, dsToImport, newEmployeeID,
-                newBusinessID, appVer, build, userID, healthData, journalData, recallData, bookingData,
-                preserveCustomerNo, progressInfo, ref importError);
-        }
 
         public int GetCurrentDBVer()
         {
@@ -416,19 +406,6 @@ namespace OPUS.WebService
             }
         }
 
-        public System.Data.DataSet GetExportData(List<int> actors, List<int> employees, List<int> businesses, bool journal, bool health, bool recall, bool booking, OPUS.General.OpusDelegates.WriteProgressInfo progressInfo)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.GetExportData(actors, employees, businesses, journal, health, recall, booking, progressInfo);
-        }
-
-        public System.Data.DataSet GetExportData(int actorID, bool journal, bool health, bool recall)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.GetExportData(actorID, journal, health, recall);
-        }
 
         public int GetDBBuild()
         {
@@ -451,19 +428,6 @@ namespace OPUS.WebService
             return mainFacade.GetSQLServerVersion();
         }
 
-        public string ConvertClassicBinToRomeLicense(string oldBinFilePathName)
-        {
-            try
-            {
-                OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-                mainFacade.LoginInfo = this.LoginInfo;
-                return mainFacade.ConvertClassicBinToRomeLicense(oldBinFilePathName);
-            }
-            catch
-            {
-                return "";
-            }
-        }
 
         public OPUS.Main.BackupStatus CheckBackup(int maxHoursWithoutBackup)
         {
@@ -2799,40 +2763,6 @@ namespace OPUS.WebService
             return mainFacade.GetNatRegFamilyBySSN(ssn);
         }
 
-        public bool SpecialFunctionDelete(OPUS.Main.eSpecialFunctionCategory category, OPUS.Main.eSpecialFunctionDeleteOption deleteOption)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.SpecialFunctionDelete(category, deleteOption);
-        }
-
-        public bool SpecialFunctionUpdate(OPUS.Main.eSpecialFunctionCategory category, OPUS.Main.OpusBuild opusBuild)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.SpecialFunctionUpdate(category, opusBuild);
-        }
-
-        public bool SpecialFunctionUpdate(OPUS.Main.eSpecialFunctionCategory category, OPUS.Main.OpusBuild opusBuild, OPUS.Main.eSpecialFunctionUpdateOption updateOption)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.SpecialFunctionUpdate(category, opusBuild, updateOption);
-        }
-
-        public bool SpecialFunctionUpdate(OPUS.Main.eSpecialFunctionCategory category, DataSet ds, OPUS.Main.eSpecialFunctionUpdateOption updateOption)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.SpecialFunctionUpdate(category, ds, updateOption);
-        }
-
-        public bool SpecialFunctionUpdate(OPUS.Main.eSpecialFunctionCategory category, DataSet ds)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.SpecialFunctionUpdate(category, ds);
-        }
 
         public System.Data.DataSet GetMunicipalityByID(int municipalityID)
         {
