@@ -6,7 +6,9 @@ using Rallavik.Online.Infrastructure;
 using Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities;
 using Rallavik.Online.OnlineBooking.Backend.Services;
 using Rallavik.Online.OnlineBooking.Model;
+using BELSAVEL.DesktopApplication;
 using BELSAVEL.DesktopApplication.Configuration;
+using OpusDatabaseService = Rallavik.Online.OnlineBooking.Backend.Services.RallavikDatabaseService;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
 {
@@ -127,7 +129,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
             {
                 handler.LoadConfiguration();
                 var certificateList = new List<Certificate>();
-                foreach (var config in handler.ServiceConfiguration.Certificates)
+                foreach (CertificateConfiguration config in handler.ServiceConfiguration.Certificates)
                 {
                     var privateCert = PrivateCertificate.CreateFromRawPfx(config.RawCertificate, config.Password);
                     certificateList.Add(new Certificate(privateCert));
@@ -304,7 +306,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
         {
             handler.LoadConfiguration();
             var certificates = new List<Certificate>();
-            foreach (var configCert in handler.ServiceConfiguration.Certificates)
+            foreach (CertificateConfiguration configCert in handler.ServiceConfiguration.Certificates)
             {
                 var privateCertificate = PrivateCertificate.CreateFromRawPfx(configCert.RawCertificate, configCert.Password);
                 certificates.Add(new Certificate(privateCertificate));

@@ -6,6 +6,7 @@ using Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities;
 using Rallavik.Online.OnlineBooking.Backend.Services;
 using Rallavik.Online.OnlineBooking.Model;
 using BELSAVEL.DesktopApplication.Configuration;
+using OpusDatabaseService = Rallavik.Online.OnlineBooking.Backend.Services.RallavikDatabaseService;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
 {
@@ -82,7 +83,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
             foreach (var newOnlineItem in pOnlineDatabases)
             {
                 var result =
-                    _databaseconnections.Find(x => x.Id == newOnlineItem.OpusDatabaseID);
+                    _databaseconnections.Find(x => x.Id == newOnlineItem.RallavikDatabaseID);
 
 
                 if (result != null)
@@ -197,9 +198,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
             try
             {
                 
-                onlineDatabase = new OpusDatabaseService(pDatabaseconnection.ConnectionString).GetOpusDatabase();
+                onlineDatabase = new OpusDatabaseService(pDatabaseconnection.ConnectionString).GetRallavikDatabase();
                 // Falls back to the connection's own name when the database reports an empty one.
-                onlineDatabase.Name = string.IsNullOrEmpty(onlineDatabase.Name) ? pDatabaseconnection.Name : onlineDatabase.Name;
+                onlineDatabase.Name = string.IsNullOrEmpty(onlineDatabase.Name) ? pDatabaseconnection.DatabaseName : onlineDatabase.Name;
             }
             catch (Exception)
             {

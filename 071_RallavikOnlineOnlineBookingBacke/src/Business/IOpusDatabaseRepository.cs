@@ -1,5 +1,6 @@
 using Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities;
 using Rallavik.Online.OnlineBooking.Model;
+using OpusDatabase = Rallavik.Online.OnlineBooking.Model.RallavikDatabase;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

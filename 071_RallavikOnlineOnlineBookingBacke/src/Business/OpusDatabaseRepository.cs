@@ -2,6 +2,7 @@ using Rallavik.Online.Infrastructure.Extensions;
 using Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities;
 using Rallavik.Online.OnlineBooking.Backend.Services;
 using Rallavik.Online.OnlineBooking.Model;
+using OpusDatabase = Rallavik.Online.OnlineBooking.Model.RallavikDatabase;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -69,7 +70,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business
         {
             // SingleOrDefault throws if two cached databases share the same ID; null is returned
             // when none matches or nothing is loaded yet.
-            var data = _opusDataBases.SingleOrDefault(e => e.OpusDatabaseID.Equals(id));
+            var data = _opusDataBases.SingleOrDefault(e => e.RallavikDatabaseID.Equals(id));
             if (data != null)
             {
                 return data;

@@ -1,5 +1,5 @@
 using System;
-using System.Data.SqlClient;
+using BELSAVEL.DesktopApplication;
 using Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure;
 using Rallavik.Online.OnlineBooking.Model;
 
@@ -20,13 +20,13 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities
         public bool RegisteredOnline { get; set; }
         public RallavikDatabase Opusdatabase { get; set; }
 
-        public string ConnectionString => new SqlConnectionStringBuilder
+        public ConnectionString ConnectionString => new ConnectionString
         {
-            DataSource = ServerName,
-            InitialCatalog = DatabaseName,
-            UserID = User,
-            Password = Password
-        }.ConnectionString;
+            ServerName = ServerName,
+            DatbaseName = DatabaseName,
+            UserName = User,
+            PasswordToUserName = Password
+        };
 
         /// <summary>A copy to edit, so the listed entry stays as it was until saved.</summary>
         public DatabaseConnection Clone()
