@@ -30,6 +30,7 @@ namespace Rallavik.Online.OnlineBooking.Model
         [DataMember(Order = 6)] public DateTime? StatusUpdated { get; set; }
         [DataMember(Order = 7)] public List<Clinic> Clinics { get; set; } = new List<Clinic>();
         [DataMember(Order = 8)] public List<Treatment> Treatments { get; set; } = new List<Treatment>();
+        [DataMember(Order = 9)] public bool Active { get; set; }
 
         /// <summary>
         /// Adds the clinics and marks them, and their clinicians, as belonging to this database.

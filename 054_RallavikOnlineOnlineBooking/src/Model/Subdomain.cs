@@ -12,5 +12,6 @@ namespace Rallavik.Online.OnlineBooking.Model
         [DataMember(Order = 1)] public string Name { get; set; }
         [DataMember(Order = 2)] public Guid AccountID { get; set; }
         [DataMember(Order = 3)] public FlexibilitySettings FlexibilitySettings { get; set; } = new FlexibilitySettings();
+        [DataMember(Order = 4)] public MediaSettings MediaSettings { get; set; }
     }
 }

@@ -19,6 +19,24 @@ namespace Rallavik.Online.Infrastructure
         {
         }
 
+        /// <summary>Opens a PFX file (the configuration client's certificate picker).</summary>
+        public PrivateCertificate(string fileName, string password)
+            : base(fileName, password, X509KeyStorageFlags.Exportable)
+        {
+        }
+
+        /// <summary>Opens the PFX as stored in the configuration (Base64 text, see CertificateConfiguration.RawCertificate).</summary>
+        public static PrivateCertificate CreateFromRawPfx(string rawPfx, string password)
+        {
+            return new PrivateCertificate(Convert.FromBase64String(rawPfx), password);
+        }
+
+        /// <summary>The PFX with its private key, as Base64 text for CertificateConfiguration.RawCertificate.</summary>
+        public string GetRawPfxBytes(string password)
+        {
+            return Convert.ToBase64String(Export(X509ContentType.Pfx, password));
+        }
+
         public DateTime ExpirationDate => NotAfter;
     }
 }
