@@ -18,14 +18,14 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Service.ViewModels
             {
                 _state = value;
 
-                // Ok and InProgress always overwrite the message with the standard text, so a
+                // Finished (OK) and Starting (in progress) always overwrite the message with the standard text, so a
                 // caller that sets Message and then one of these states loses its own text.
                 switch (value)
                 {
-                    case SyncStatus.StatusType.Ok:
+                    case SyncStatus.StatusType.Finished:
                         Message = Resources.ManageServiceView_StatusType_OK;
                         break;
-                    case SyncStatus.StatusType.InProgress:
+                    case SyncStatus.StatusType.Starting:
                         Message = Resources.ManageServiceView_StatusType_InProgress;
                         break;
                     case SyncStatus.StatusType.Error:

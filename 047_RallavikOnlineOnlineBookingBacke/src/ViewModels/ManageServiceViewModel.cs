@@ -115,11 +115,11 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Service.ViewModels
         {
             switch (component)
             {
-                case SyncStatus.Component.BackendServer:
+                case SyncStatus.Component.Server:
                     ServiceServerState.Message = message;
                     ServiceServerState.State = statusType;
                     break;
-                case SyncStatus.Component.DataSynchornisation:
+                case SyncStatus.Component.DataSynchronization:
                     ServiceDataSynchronizationState.Message = message;
                     ServiceDataSynchronizationState.State = statusType;
                     break;
@@ -149,7 +149,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Service.ViewModels
 
                 if (ServiceEntities[0].ServiceStatus == ServiceControllerStatusEx.Running)
                 {
-                    SyncStatus.Finished(SyncStatus.Component.BackendServerService);
+                    SyncStatus.Finished(SyncStatus.Component.Service);
                 }
 
                 // WPF re-runs command CanExecute checks only on UI events, so a status change seen
@@ -175,9 +175,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Service.ViewModels
             {
                 // Resets all three components so results from an earlier attempt are not shown
                 // during this one.
-                ServiceConfigurationState.State = SyncStatus.StatusType.NotStarted;
-                ServiceDataSynchronizationState.State = SyncStatus.StatusType.NotStarted;
-                ServiceServerState.State = SyncStatus.StatusType.NotStarted;
+                ServiceConfigurationState.State = SyncStatus.StatusType.Idle;
+                ServiceDataSynchronizationState.State = SyncStatus.StatusType.Idle;
+                ServiceServerState.State = SyncStatus.StatusType.Idle;
 
                 // Also true for an empty connection list, so start is refused when there are no
                 // connections at all.
@@ -207,7 +207,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Service.ViewModels
                 }
 
                 //Prepare server component for start, so frontend can show it.
-                SyncStatus.Start(SyncStatus.Component.BackendServerService);
+                SyncStatus.Start(SyncStatus.Component.Service);
 
                 ServiceEntities[0].StartService();
                 return;

@@ -32,6 +32,18 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities
             RefreshState();
         }
 
+        public void Install()
+        {
+            _serviceHelper.InstallService();
+            RefreshState();
+        }
+
+        public void Uninstall()
+        {
+            _serviceHelper.UninstallService();
+            RefreshState();
+        }
+
         public void StopService()
         {
             _serviceHelper.StopService();

@@ -6,7 +6,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Services
     public interface IDatabaseConnectionService
     {
         DatabaseConnection CreateDatabaseConnection();
-        IEnumerable<DatabaseConnection> GetDatabaseConnections();
+        List<DatabaseConnection> GetDatabaseConnections();
         int TestDatabase(DatabaseConnection databaseConnection);
         int SaveDatabaseConnection(DatabaseConnection databaseConnection);
         int RemoveDatabaseConnection(DatabaseConnection databaseConnection);
