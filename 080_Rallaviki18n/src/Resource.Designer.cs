@@ -34,6 +34,24 @@ namespace Rallavik.i18n {
             }
         }
 
+        public static string ErrorMessage_InvalidEmail {
+            get {
+                return ResourceManager.GetString("ErrorMessage_InvalidEmail", resourceCulture);
+            }
+        }
+
+        public static string ErrorMessage_InvalidPhoneNumber {
+            get {
+                return ResourceManager.GetString("ErrorMessage_InvalidPhoneNumber", resourceCulture);
+            }
+        }
+
+        public static string ErrorMessage_RequiredField {
+            get {
+                return ResourceManager.GetString("ErrorMessage_RequiredField", resourceCulture);
+            }
+        }
+
         public static string AllDaysAreDisabled {
             get {
                 return ResourceManager.GetString("AllDaysAreDisabled", resourceCulture);
