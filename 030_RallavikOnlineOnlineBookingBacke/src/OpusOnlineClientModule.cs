@@ -21,6 +21,10 @@ using Rallavik.Online.OnlineBooking.Backend.Services;
 using Prism.Ioc;
 using Prism.Modularity;
 using Prism.Regions;
+using ICertificateService = Rallavik.Online.OnlineBooking.Backend.Client.Domain.Services.ICertificateService;
+using CertificateService = Rallavik.Online.OnlineBooking.Backend.Client.Domain.Services.CertificateService;
+using ICertificateRepository = Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business.ICertificateRepository;
+using CertificateRepository = Rallavik.Online.OnlineBooking.Backend.Client.Domain.Business.CertificateRepository;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Module
 {
@@ -106,7 +110,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module
 
                 // With several databases the one whose name sorts first is used, so the choice
                 // does not depend on the order in the configuration.
-                DatabaseConfiguration databaseConfiguration = configurationHandler.ServiceConfiguration?.Databases.OrderBy(x=>x.DatabaseName).FirstOrDefault();
+                DatabaseConfiguration databaseConfiguration = configurationHandler.ServiceConfiguration?.Databases.Cast<DatabaseConfiguration>().OrderBy(x=>x.DatabaseName).FirstOrDefault();
 
                 // With no configuration or no database, a context on an empty connection is
                 // returned instead of null, so resolving never fails here; using it will fail

@@ -7,6 +7,7 @@ using Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities;
 using Rallavik.Online.OnlineBooking.Backend.Client.Domain.Services;
 using Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels.MyAccount;
 using Rallavik.Online.OnlineBooking.Backend.Client.Module.Views;
+using Rallavik.Online.OnlineBooking.Backend.Client.Module.Service.Views;
 using Prism.Regions;
 using System;
 using System.Collections.ObjectModel;

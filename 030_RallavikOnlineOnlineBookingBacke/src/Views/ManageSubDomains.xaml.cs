@@ -1,9 +1,6 @@
 using Rallavik.i18n;
 using Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels;
 using Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels.SubViewModels;
-using Rallavik.Online.OnlineBooking.Common.Dtos;
-using Prism.Events;
-using BELSAVEL.DesktopApplication.Services;
 using System;
 using System.Reflection;
 using System.Threading.Tasks;

@@ -12,5 +12,13 @@ namespace Rallavik.Online.OnlineBooking.Model
         [DataMember(Order = 1)] public Guid AccountID { get; set; }
         [DataMember(Order = 2)] public string Name { get; set; }
         [DataMember(Order = 3)] public string AccountNumber { get; set; }
+        [DataMember(Order = 4)] public DateTime Created { get; set; }
+        [DataMember(Order = 5)] public string Company { get; set; }
+        [DataMember(Order = 6)] public string ContactName { get; set; }
+        [DataMember(Order = 7)] public string ContactEmail { get; set; }
+        [DataMember(Order = 8)] public string ContactPhone { get; set; }
+        [DataMember(Order = 9)] public bool? Active { get; set; }
+        [DataMember(Order = 10)] public bool EnterpriseAccount { get; set; }
+        [DataMember(Order = 11)] public bool HasOutageNotificationEnabled { get; set; }
     }
 }

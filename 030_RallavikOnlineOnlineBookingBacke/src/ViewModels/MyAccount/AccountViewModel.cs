@@ -94,7 +94,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels.MyAccou
             ContactPhone = account.ContactPhone;
             // AccountId is set after the display fields, so listeners on AccountId see the other
             // values already current.
-            AccountId = account.ID;
+            AccountId = account.AccountID;
             Active = account.Active;
             EnterpriseAccount = account.EnterpriseAccount;
             // The view model property is plural (Notifications) while the Account property is
@@ -115,7 +115,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels.MyAccou
                 ContactName = account.ContactName,
                 ContactEmail = account.ContactEmail,
                 ContactPhone = account.ContactPhone,
-                AccountId = account.ID,
+                AccountId = account.AccountID,
                 Active = account.Active,
                 EnterpriseAccount = account.EnterpriseAccount,
                 HasOutageNotificationsEnabled = account.HasOutageNotificationEnabled
@@ -135,7 +135,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels.MyAccou
                 ContactName = this.ContactName,
                 ContactEmail = this.ContactEmail,
                 ContactPhone = this.ContactPhone,
-                ID = this.AccountId,
+                AccountID = this.AccountId,
                 Active = this.Active,
                 EnterpriseAccount = this.EnterpriseAccount,
                 HasOutageNotificationEnabled = this.HasOutageNotificationsEnabled
