@@ -15,6 +15,7 @@ using System.ComponentModel;
 using System.Linq;
 using System.Windows;
 using System.Windows.Input;
+using ClinicApiPermission = Rallavik.Online.OnlineBooking.Model.ClinicApiPermission;
 
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
 {
@@ -163,13 +164,13 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.ViewModels
 
                 // version is passed by ref, so the version read here feeds the feature check in
                 // the else branch.
-                if (service.DatabaseUpdateNeeded(ref version))
+                if (service.DatabaseUpdateNeeded(out version))
                 {                    
                     _outdatedDatabases.Add(connection.ServerName + ";" + connection.DatabaseName);
                 }
                 else
                 {
-                    var isStartupDateSupported = DBVersionService.IsFeatureSupportedForVersion(FeatureDatabaseDependency.EnableOptinAfterStartUpDate, version);
+                    var isStartupDateSupported = DBVersionService.IsFeatureSupportedForVersion(FeatureDatabaseDependency.OptinStartUpDate, version);
 
                     // During a revert the list is not filled, so the start-up date warning appears
                     // on first load but not again after a revert.

@@ -134,5 +134,30 @@ namespace Rallavik.Online.Infrastructure.Extensions {
             // Parts are not trimmed, so "1, 2" passes " 2" to the converter.
             return source.Split(CommaDelimiterCharacter).Select(x => x.ConvertTo<T>()).ToList();
         }
-    }
+
+        /// <summary>
+        /// Sets the value under the key, adding the key when it is missing.
+        /// </summary>
+        public static void AddOrUpdate<TKey, TValue>(this IDictionary<TKey, TValue> dictionary, TKey key, TValue value) {
+            dictionary[key] = value;
+        }
+
+        /// <summary>
+        /// Keeps a changed item in the key's list of changes: the item is listed once, and taken off again (the key with
+        /// its last item) when it equals its original value.
+        /// </summary>
+        public static void AddOrRemove<TKey, T>(this IDictionary<TKey, List<T>> dictionary, TKey key, T changed, T original) {
+            if (!dictionary.TryGetValue(key, out var changes)) {
+                changes = new List<T>();
+                dictionary.Add(key, changes);
+            }
+            changes.RemoveAll(item => ReferenceEquals(item, changed));
+            if (!Equals(changed, original)) {
+                changes.Add(changed);
+            }
+            if (changes.Count == 0) {
+                dictionary.Remove(key);
+            }
+        }
+}
 }
