@@ -4,7 +4,6 @@ using System.Data;
 using System.Xml;
 using log4net;
 using OPUS.Crypto;
-using OPUS.DataAccess.Dental.TandenV3;
 using OPUS.General;
 using System.Windows.Forms;
 using System.Data.SqlClient;
@@ -85,48 +84,6 @@ namespace OPUS.DataAccess.Dental
 
 
         #region V3 av Försäkringskassan
-        /// <summary>
-        /// Returnerar ett felobjekt med de fel som skickades från Försäkringskassans web service
-        /// </summary>
-        /// <param name="errorResponse"></param>
-        /// <returns>OPUS.General.OpusException</returns>
-        public OpusException GetOpusException_V3(ErrorResponseType errorResponse, bool createErrorMessage)
-        {
-            // An empty exception with no table rows is returned when errorResponse.error is null,
-            // so callers must check ErrorTable.Rows.Count rather than rely on the result being
-            // null.
-            OpusException exception = new OpusException("");
-            DataRow errorRow = null;
-            string errorMessage = "";
-            if (errorResponse.error != null)
-            {
-                // Skapa felmeddelanden som visas i ett exception
-                if (createErrorMessage)
-                {
-                    // With createErrorMessage false, the message stays empty, but the error table
-                    // below is still filled.
-                    for (int i = 0; i < errorResponse.error.Length; i++)
-                    {
-                        errorMessage += errorResponse.error[i].errortext + "\n";
-                    }
-                }
-                exception = new OpusException(errorMessage);
-                
-                // Skapa feltabell med alla fel som finns i affärsmeddelandet
-                for (int i = 0; i < errorResponse.error.Length; i++)
-                {
-                    errorRow = exception.ErrorTable.NewRow();
-                    // The column is named "Errortext" here and "ErrorText" in the SoapException
-                    // overload. DataTable column lookup is case-insensitive, so both hit the same
-                    // column.
-                    errorRow["ErrorCode"] = errorResponse.error[i].errorcode;            
-                    errorRow["Errortext"] = errorResponse.error[i].errortext; 
-                    errorRow["ErrorDetail"] = errorResponse.error[i].errordetails;
-                    exception.ErrorTable.Rows.Add(errorRow);
-                }
-            }
-            return exception;
-        }
 
 
         /// <summary>
@@ -266,67 +223,13 @@ namespace OPUS.DataAccess.Dental
 
 
 
-        public virtual void CheckPatients_V3(List<int> actors, int businessID, string userSSN, string orgNo)
-        {
-            TandenFetcher fetcher = new TandenFetcher();
-            fetcher.LoginInfo = LoginInfo;
-            DataSet dsPatients = fetcher.GetPatientFKSubmitInfo(actors);
-            ItemChoiceType1 identityType;
-            string identity;
-            // Each patient gets a fresh identityType, because GetPatientIdentity_V3 overwrites it
-            // through ref. A table other than "Patient" would not be read.
-            foreach (DataRow rowPat in dsPatients.Tables["Patient"].Rows)
-            {
-                identityType = ItemChoiceType1.socialsecuritynumber;
-                // ToString on a DBNull column gives "", which makes a missing Country count as
-                // Swedish.
-                identity = this.GetPatientIdentity_V3(int.Parse(rowPat["ActorID"].ToString()),ref  identityType, rowPat["Country"].ToString(), rowPat["DisplayedPersonalNo"].ToString(), rowPat["EuCertificateNo"].ToString(), rowPat["PassportNo"].ToString());
-                TandenCheckPatient_V3(userSSN, businessID, int.Parse(rowPat["ActorID"].ToString()),identity, identityType, orgNo, false);
-            }
-        }
 
 
 
 
 
 
-        /// <summary>
-        /// Return the FKPatientInfo for a patient
-        /// </summary>
-        /// <param name="actorID"></param>
-        /// <returns>DataSet</returns>
-        public virtual DataSet GetSeFKPatientByActorID_V3(int actorID)
-        {
-            try
-            {
-                TandenFetcher counter = new TandenFetcher();
-                counter.LoginInfo = LoginInfo;
-                return counter.GetSeFKPatientByActorID_V3(actorID);
-            }
-            catch (System.Exception)
-            {
-                return null;
-            }
-        }
 
-        /// <summary>
-        /// Return the dental care contracts for a patient
-        /// </summary>
-        /// <param name="actorID"></param>
-        /// <returns>DataSet</returns>
-        public virtual DataSet GetSeDentalCareContractByActorID_V3(int actorID)
-        {
-            try
-            {
-                TandenFetcher counter = new TandenFetcher();
-                counter.LoginInfo = LoginInfo;
-                return counter.GetSeDentalCareContractByActorID_V3(actorID);
-            }
-            catch (System.Exception)
-            {
-                return null;
-            }
-        }
 
         /// <summary>
         /// Return the FKATBInfo for a patient
@@ -586,49 +489,6 @@ namespace OPUS.DataAccess.Dental
 
 
 
-        public int CreateStatisticalVisit(int patinetID, int rid, string clinicID, int teethCount, int untreatedTeethCount, string cause)
-        {
-            int visitsCount = 0;
-            StatisticalFetcher statFetcher = new StatisticalFetcher();
-            DataTable dt = statFetcher.GetUnhandledTreatments(patinetID, rid);
-            // Returns 0 with nothing written when there are no unhandled treatments.
-            if (dt.Rows.Count == 0) return visitsCount;
-
-            // Each row's visit day is BehDato if set, otherwise Dato, with the time cut off via a
-            // short-date round trip. For example, two rows at 09:00 and 14:00 on the same day give
-            // one visit. Distinct relies on q<DateTime> equality, which is not shown here.
-            var visists = (from names in dt.AsEnumerable()
-                           select new q<DateTime>(
-                              names.IsNull("BehDato")
-                              ? Convert.ToDateTime(names.Field<DateTime>("Dato").ToShortDateString())
-                              : Convert.ToDateTime(names.Field<DateTime>("BehDato").ToShortDateString()
-                              ))).Distinct().Select(x => x.date).ToList();
-
-            foreach (DateTime item in visists)
-            {
-                visitsCount++;
-                StatisticalModifier statModifier = new StatisticalModifier();
-                int statVisitID = statModifier.CreateSeStatisticalVisit(patinetID, clinicID, teethCount, untreatedTeethCount, item, cause);
-
-                // Every treatment row is compared with every visit day, so the work is rows ×
-                // days. A row whose BehDato and Dato are both null has date "" and is never linked
-                // to a visit.
-                foreach (DataRow dr in dt.Rows)
-                {
-                    string dateBeh = "";
-                    if (dr["BehDato"] != System.DBNull.Value)
-                        dateBeh = Convert.ToDateTime(dr["BehDato"]).ToShortDateString();
-                    else if(dr["Dato"] != System.DBNull.Value)
-                        dateBeh = Convert.ToDateTime(dr["Dato"]).ToShortDateString();
-
-                     // Days are compared as short-date strings in the current culture. This
-                     // matches the key built above only while both sides use the same culture.
-                     if (dateBeh == item.ToShortDateString())
-                        statModifier.UpdateSeStatisticalVisitTreatment(int.Parse(dr["SeStatisticalVisitTreatmentsID"].ToString()), statVisitID);
-                }
-            }
-            return visitsCount;
-        }
 
         public void CreateStatisticalVisitTreatment(int patientID, int record_ID, string diagnosisCode, string treatmentCode, string tooth, string position)
         {
@@ -828,82 +688,7 @@ namespace OPUS.DataAccess.Dental
         }
 
 
-        /// <summary>
-        /// Return a connid string witha  ssn fitted in
-        /// </summary>
-        private string GetPatientIdentity(int patientActorID, ref SeFakAPI_v1.ItemChoiceType identityType, string country, string displayedPersonalNo, string euCertificate, string passportNo)
-        {
 
-            try
-            {
-                // The regex allows digits with at most one hyphen between them, for example
-                // "19121212-1212". Only then is a valid Swedish number used, with the hyphen
-                // removed.
-                Regex rxSSN = new Regex("^[0-9]+[-]?[0-9]+$");
-                // The type defaults to foreign identity and becomes socialsecuritynumber only on
-                // the Swedish path. Callers must pass a variable they expect to be overwritten.
-                identityType = SeFakAPI_v1.ItemChoiceType.foreignidentitynumber;
-                // An empty country counts as Sweden. For other cases the EU certificate number is
-                // preferred, then the passport number, which may itself be empty.
-                if (country == "" || country == "SE")
-                {
-                    if (Functions.IsSwedishSSNValid(displayedPersonalNo) && rxSSN.IsMatch(displayedPersonalNo))//Utifall det är ogiltigt ska alltid eu certifikatet vara förstahandsvalet
-                    {
-                        identityType = SeFakAPI_v1.ItemChoiceType.socialsecuritynumber;
-                        return displayedPersonalNo.Replace("-", "");
-                    }
-                    else
-                    {
-                        return euCertificate.Length != 0 ? euCertificate : passportNo;
-                    }
-                }
-                else
-                {
-                    return euCertificate.Length != 0 ? euCertificate : passportNo;
-                }
-
-            }
-            catch
-            {
-                // Any exception, such as a null argument, gives "". The identityType may then
-                // already have been set to foreignidentitynumber.
-                return "";
-            }
-        }
-
-        /// <summary>
-        /// Return a connid string witha  ssn fitted in
-        /// </summary>
-        private string GetPatientIdentity_V3(int patientActorID, ref ItemChoiceType1 identityType, string country, string displayedPersonalNo, string euCertificate, string passportNo)
-        {
-
-            try
-            {
-                Regex rxSSN = new Regex("^[0-9]+[-]?[0-9]+$");
-                identityType = ItemChoiceType1.foreignidentitynumber;
-                if (country == "" || country == "SE")
-                {
-                    if (Functions.IsSwedishSSNValid(displayedPersonalNo) && rxSSN.IsMatch(displayedPersonalNo))//Utifall det är ogiltigt ska alltid eu certifikatet vara förstahandsvalet
-                    {
-                        identityType = ItemChoiceType1.socialsecuritynumber;
-                        return displayedPersonalNo.Replace("-", "");
-                    }
-                    else
-                    {
-                        return euCertificate.Length != 0 ? euCertificate : passportNo;
-                    }
-                }
-                else
-                {
-                    return euCertificate.Length != 0 ? euCertificate : passportNo;
-                }
-
-            }
-            catch
-            {
-                return "";
-            }
-        }
 
         /// <summary>
         /// Validates the server certificate.
@@ -1118,67 +903,7 @@ namespace OPUS.DataAccess.Dental
             throw new OpusException("Certifikatet är ogiltigt. Kontrollera lösenordsnyckeln i firmakortet", OpusExceptionType.Certificate);
         }
 
-        /// <summary>
-        /// Unlike CheckPatients_V3, this version takes the table and column names from the caller
-        /// and returns the collected check results.
-        /// </summary>
-        public virtual System.Data.DataSet CheckPatients(string strUserSSN, int businessID, string orgNo, System.Data.DataSet ds, string tableName, string columnNamePatientActorID, string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
-        {
-            DataSet resultDs = new DataSet();
-            int patientActorID;
-            string country;
-            string displayedPersonalNo;
-            string euCetrificate;
-            string passportNumber;
-            SeFakAPI_v1.ItemChoiceType identityType = SeFakAPI_v1.ItemChoiceType.socialsecuritynumber;
-            string identity;
-            DataSet tmpDs;
-            foreach (DataRow row in ds.Tables[tableName].Rows)
-            {
-                // This cast requires the actor column to hold a boxed int. A null or a different
-                // numeric type throws.
-                patientActorID = (int)row[columnNamePatientActorID];
-                country = row[columnNameCountry].ToString();
-                displayedPersonalNo = row[columnNameDisplayedPersonalNo].ToString();
-                euCetrificate = row[columnNameEuCertificate].ToString();
-                passportNumber = row[columnNamePassportNo].ToString();
-                identityType = SeFakAPI_v1.ItemChoiceType.socialsecuritynumber;
 
-                // Get callingPersonID based on Country and displayedPersonalNo
-
-                identity = GetPatientIdentity(patientActorID, ref identityType, country, displayedPersonalNo, euCetrificate, passportNumber);
-                tmpDs = CheckPatient(strUserSSN, businessID, patientActorID, identity, identityType, orgNo, false);
-                // Results from every patient are merged into one DataSet. Rows with matching
-                // primary keys, if the tables have them, are overwritten by later patients.
-                resultDs.Merge(tmpDs);
-            }
-            return resultDs;
-        }
-
-        /// <summary>
-        /// Returnerar ett dataset med patientens aktuella information
-        /// (callingPersonID)
-        /// baserat på PatientId
-        /// </summary>
-        /// <param name="patientActorID"></param>
-        /// <returns>Dataset</returns>
-        public virtual DataSet CheckPatient(
-            String strUserSSN,
-            int businessID,
-            string orgNo,
-            int patientActorID,
-            String displayedPersonalNo,
-            string country,
-            String euCetrificate,
-            String passportNumber,
-            Boolean override24)
-        {
-            SeFakAPI_v1.ItemChoiceType identityType = SeFakAPI_v1.ItemChoiceType.socialsecuritynumber;
-            string identity = GetPatientIdentity(patientActorID, ref identityType, country, displayedPersonalNo, euCetrificate, passportNumber);
-            // The order of orgNo differs between this overload's parameters and the inner
-            // CheckPatient call. This forwarding is the place to keep it right.
-            return CheckPatient(strUserSSN, businessID, patientActorID, identity, identityType, orgNo, override24);
-        }
         #endregion
 
     }
