@@ -1,5 +1,6 @@
 // Moved here unchanged from DentalWebService.5.cs: the members that pass FK Tanden V3 web-service types (their
-// generated proxy classes are not in the first commit); left out of the build until those types stand.
+// generated proxy classes are not in the first commit), or call Dental facade members that do so (019 Dental.3.Tanden.cs);
+// left out of the build until those types stand.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -33,6 +34,23 @@ namespace OPUS.WebService
             d.LoginInfo = this.LoginInfo;
             return (d.FileSendAttachment_V3(businessID, clinicId, orgNumber, userId, filename, contentType,
                 base64Content, externalId, transactionid, endflag, requestId, cert));
+        }
+
+        /// <summary>
+        /// The connection and transaction are passed by ref, so the business layer may replace them
+        /// and the caller sees the replacement. The caller owns both and must commit or roll back.
+        /// </summary>
+        public DataSet TandenReverseAndSaveClaimRequest_V3(int businessID, string organizationNumber, DataSet dsToReverse, ref SqlConnection sqlCon, ref SqlTransaction trans)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = this.LoginInfo;
+
+            // The user id sent on is the active user's personal identity number from the
+            // process-wide OpusGlobal, not from LoginInfo, so it depends on that singleton holding
+            // the right user.
+            string userID = _opusGlb.ActiveUser.PersonalIdentityNumber;
+            return d.TandenReverseAndSaveClaimRequest_V3(userID, businessID, organizationNumber, dsToReverse, ref sqlCon, ref trans);
+            
         }
     }
 }

@@ -182,22 +182,6 @@ namespace OPUS.WebService
             return d.GetFK32005ByClaimID_V3(contractID, fkActorID);
         }
 
-        /// <summary>
-        /// The connection and transaction are passed by ref, so the business layer may replace them
-        /// and the caller sees the replacement. The caller owns both and must commit or roll back.
-        /// </summary>
-        public DataSet TandenReverseAndSaveClaimRequest_V3(int businessID, string organizationNumber, DataSet dsToReverse, ref SqlConnection sqlCon, ref SqlTransaction trans)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = this.LoginInfo;
-
-            // The user id sent on is the active user's personal identity number from the
-            // process-wide OpusGlobal, not from LoginInfo, so it depends on that singleton holding
-            // the right user.
-            string userID = _opusGlb.ActiveUser.PersonalIdentityNumber;
-            return d.TandenReverseAndSaveClaimRequest_V3(userID, businessID, organizationNumber, dsToReverse, ref sqlCon, ref trans);
-            
-        }
 
 
         public bool CheckHasBeenPreAssessment(String ids)

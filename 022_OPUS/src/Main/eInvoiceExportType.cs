@@ -11,6 +11,7 @@ namespace OPUS.Main
 		ProductID = 1, 
 		PriceCode = 2, 
 		Taxa = 3, 
-		PayerInvoice = 4 
+		PayerInvoice = 4,
+		UPDATE = 5 
 	};
 }
