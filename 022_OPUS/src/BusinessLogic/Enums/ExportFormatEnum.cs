@@ -1,15 +1,19 @@
-// Written from its callers: the members are those the code uses; the numbering follows first use.
+// Written from its callers: the members are those the code uses. The values that the first commit's SQL
+// compares EconomySettingActor.ExportFileType with are kept: CREDICARE 3 (CredicareController), SveaFinans 5
+// (SveaFinansController), Payzmart 6 (PayzmartController), PayEx 7 (PayExController). The first commit gives
+// OPUS_DEFAULT, INKASSO_DIREKT, Rivr and NEW_FORMAT no value: theirs are new (1, 2 in the order ExportFormat
+// lists them; 8, 9 after PayEx).
 namespace OPUS.BusinessLogic.Enums
 {
     public enum ExportFormatEnum
     {
-        SveaFinans = 1,
-        OPUS_DEFAULT = 2,
-        INKASSO_DIREKT = 3,
-        CREDICARE = 4,
-        Payzmart = 5,
-        PayEx = 6,
-        Rivr = 7,
-        NEW_FORMAT = 8
+        OPUS_DEFAULT = 1,
+        INKASSO_DIREKT = 2,
+        CREDICARE = 3,
+        SveaFinans = 5,
+        Payzmart = 6,
+        PayEx = 7,
+        Rivr = 8,
+        NEW_FORMAT = 9
     }
 }

@@ -15,7 +15,7 @@ namespace OPUS.BusinessLogic.Validation
 
         public KelaInvoicedRowFetcher()
         {
-            _connectionString = OPUS.Facade.Connection.LoginInfo.ConnectionString;
+            _connectionString = OPUS.BusinessLogic.Facade.Connection.LoginInfo.ConnectionString;
         }
 
         public IList<KelaInvoicedRow> GtalsaNixRows( IEnumerable<int> journalIds )

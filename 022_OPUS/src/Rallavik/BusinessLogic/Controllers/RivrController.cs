@@ -1,5 +1,6 @@
 using OPUS.BusinessLogic.DA;
 using OPUS.BusinessLogic.Entities;
+using OPUS.BusinessLogic.Enums;
 using OPUS.Crypto;
 using OPUS.Data.Main;
 using OPUS.DataAccess.Main;
@@ -484,7 +485,7 @@ ELSE
         SET @ExportFileType = ISNULL((SELECT ExportFileType FROM EconomySettingActor WHERE ActorID = @EnterpriseID), 0) 
     END 
 
-IF @ExportFileType = " + ((int) Export.ExportType.Rivr) + @"
+IF @ExportFileType = " + ((int) ExportFormatEnum.Rivr) + @"
     SET @RivrExportEnabled = 1
 
 SELECT @RivrExportEnabled AS ExportEnabled";
