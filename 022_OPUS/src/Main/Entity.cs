@@ -676,6 +676,13 @@ namespace OPUS.Main
         frameFrameSetting = 661,
         framePDocument = 662,
         frameRunMain = 663,
-        frmPatientCountyJournal = 664
+        frmPatientCountyJournal = 664,
+        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.7.3, .13.3); the first
+        // commit gives them no value: theirs are new.
+        ClaimXMLSE = 665,
+        StudentJournal_Patients_Edit = 666,
+        StudentJournal_Patients_Create = 667,
+        StudentJournal_Patients_Delete = 668,
+        StudentJournal_Research = 669
     }
 }

@@ -29,7 +29,17 @@ namespace OPUS.Main
         MessageCentral,
         AccessSystem,
         PRIVILIX,
-        V8Dashboard
+        V8Dashboard,
+        // Groups that 070's upgrade steps register in or remove from table PermissionEntityGroup (OpusUpdate.2.3,
+        // .3.3, .4.3, .9.3, .13.3, .39, .40, .41, in that order); the first commit gives them no value: theirs are new.
+        Settings,
+        Statistics,
+        ePaper,
+        Estimate,
+        StudentJournal,
+        PatientInfo,
+        PreblockModel,
+        EconomyAgreementPrice
     }
 
     public enum ExternalServiceValidFor: short
@@ -83,7 +93,11 @@ namespace OPUS.Main
         /// <summary>
         /// Added to the build of internal installations, outside General.
         /// </summary>
-        BrightPensionBuild = 0x8000
+        BrightPensionBuild = 0x8000,
+        // Editions that 070's upgrade steps compare the current build with (OpusDBPredef.2, OpusConvert.5);
+        // the first commit gives them no value: theirs are new, two unused bits inside General.
+        FM = 0x2000,
+        HygienistKP = 0x4000
     }
 
     /// <summary>
@@ -134,7 +148,11 @@ namespace OPUS.Main
     {
         None = 0,
         Private = 1,
-        PublicSector = 2
+        PublicSector = 2,
+        // Types that 070 compares the licence's application type with (OpusUpdate.7.3, OpusConvert.4); the first
+        // commit gives them no value: theirs are new.
+        UAD = 3,
+        Familiy = 4
     }
 
     [Serializable]
@@ -207,7 +225,12 @@ namespace OPUS.Main
         UserGroup_R_C_M_D = 6,
         UserGroup_C_M_D = 7,
         UPBusiness_Yes = 8,
-        UserGroup_Own_District_All = 9
+        UserGroup_Own_District_All = 9,
+        // Types that 070's upgrade steps write into table PermissionType / PermissionEntity.PermissionType_ID
+        // (OpusUpdate.4.3, .6.3, .43, in that order); the first commit's seed (rows 1-9) gives them no value: theirs are new.
+        eReadOnly = 10,
+        WitnessOnly = 11,
+        AdministrativePermission = 12
     }
 
     public enum PermissionOwnerType

@@ -62,7 +62,20 @@ namespace OPUS.Main
         KidneyDisease = 57,
         StomachAndIntestinalDisease = 58,
         AutoimmuneDisease = 59,
-        NeurologicalDisease = 60
+        NeurologicalDisease = 60,
+        // Fields that 070's upgrade steps register in table HealthField (OpusUpdate.2.3, .3.3, .45, in that order);
+        // the first commit gives them no value: theirs are new.
+        LacksAntibiotics = 61,
+        MatricesAndWoodwedges = 62,
+        eroTop = 63,
+        eroBottom = 64,
+        BracketsBands = 65,
+        HealthCostumer = 66,
+        HealthRecord = 67,
+        HealthAllergyPenicillin = 68,
+        HealthAbdomen = 69,
+        HealthBleedingDisorder = 70,
+        ExternalCaveDate = 71
     }
 
     public enum Jaw

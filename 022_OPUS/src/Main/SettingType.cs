@@ -22,6 +22,15 @@ namespace OPUS.Main
         Computer = 21,
         Room = 22,
         Office = 23,
-        UserComputer = 25
+        UserComputer = 25,
+        // Setting numbers that 070's upgrade steps (OpusUpdate.39) register in table Setting under this enum's name;
+        // the first commit gives them no value (no seed row names them): theirs are new, after the highest seeded Setting ID (439).
+        SpinningPic = 440,
+        TimeLogType = 441,
+        UseCheckConnectionThread = 442,
+        PrintIDLabelAfterSave = 443,
+        InvoiceComponentCheck = 444,
+        UsePEMessage = 445,
+        OPUS7rpt1401TextDays = 446
     }
 }
