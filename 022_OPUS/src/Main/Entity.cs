@@ -677,6 +677,13 @@ namespace OPUS.Main
         framePDocument = 662,
         frameRunMain = 663,
         frmPatientCountyJournal = 664,
-        MainForm = 665
+        MainForm = 665,
+        // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.7.3, .13.3); the first
+        // commit gives them no value: theirs are new.
+        ClaimXMLSE = 666,
+        StudentJournal_Patients_Edit = 667,
+        StudentJournal_Patients_Create = 668,
+        StudentJournal_Patients_Delete = 669,
+        StudentJournal_Research = 670
     }
 }
