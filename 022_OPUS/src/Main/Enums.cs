@@ -98,9 +98,9 @@ namespace OPUS.Main
         /// </summary>
         BrightPensionBuild = 0x8000,
         // Editions that 070's upgrade steps compare the current build with (OpusDBPredef.2, OpusConvert.5);
-        // the first commit gives them no value: theirs are new, two unused bits inside General.
-        FM = 0x2000,
-        HygienistKP = 0x4000
+        // the first commit gives them no value: theirs are new bits outside General (its fifteen bits are all named).
+        FM = 0x80000,
+        HygienistKP = 0x100000
     }
 
     /// <summary>
