@@ -677,6 +677,12 @@ namespace OPUS.Main
         framePDocument = 662,
         frameRunMain = 663,
         frmPatientCountyJournal = 664,
-        MainForm = 665
+        MainForm = 665,
+        // Written from 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the
+        // others are entities that 070 does not register; the first commit gives them no value: theirs are new.
+        NotDefined = None,
+        Access_general = 666,
+        CaptionOnly = 667,
+        PivotGridReport = 668
     }
 }

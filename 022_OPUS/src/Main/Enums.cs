@@ -83,7 +83,12 @@ namespace OPUS.Main
         /// <summary>
         /// Added to the build of internal installations, outside General.
         /// </summary>
-        BrightPensionBuild = 0x8000
+        BrightPensionBuild = 0x8000,
+        // Product lines that 067's frmPrintSettings tells apart (dental, vision therapy, physiotherapy); the first
+        // commit gives them no value: theirs are new, bits above the editions, outside General.
+        Dental = 0x10000,
+        VT = 0x20000,
+        Physio = 0x40000
     }
 
     /// <summary>
@@ -262,7 +267,12 @@ namespace OPUS.Main
         // View_Protected and Levittivarning are rights of their own, each an unused bit.
         WRITE = Create | Modify,
         View_Protected = 1024,
-        Levittivarning = 2048
+        Levittivarning = 2048,
+        // Written from 067 (PermissionProvider, WizardForm, ButtonPanel, frmPrintSettings): None is no permission set
+        // (NotSet); Permission_to_access and Admin are rights of their own, unused bits, new.
+        None = NotSet,
+        Permission_to_access = 4096,
+        Admin = 8192
     }
 
     [Serializable]
@@ -291,13 +301,18 @@ namespace OPUS.Main
     {
         None = 0,
         DatabaseView = 1,
-        ExternalDBFile = 2
+        ExternalDBFile = 2,
+        // 067's PivotUserControl: the sources 070 registers with DataSourceType 1 run their CommandTSQL.
+        TSQLQuery = DatabaseView
     }
 
     public enum PivotReportParameterType
     {
         None = 0,
-        General = 1
+        General = 1,
+        // 067's PivotUserControl: ParamType 0 runs the query without parameters, 1 with the general ones.
+        NoParams = None,
+        InParams = General
     }
 
     [Serializable]

@@ -22,6 +22,9 @@ namespace OPUS.Main
         Computer = 21,
         Room = 22,
         Office = 23,
-        UserComputer = 25
+        UserComputer = 25,
+        // 067's OPUSPrinterSettings: a partner computer's print settings for non-local printers (a negative owner).
+        // The first commit gives it no value: new, the next unused number.
+        PartnerNonLocalPrinters = 26
     }
 }

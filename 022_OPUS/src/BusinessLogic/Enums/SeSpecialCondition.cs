@@ -44,6 +44,21 @@ namespace OPUS.BusinessLogic.Enums
         S90 = 39,
         ATV = 40,
         Uppsökande = 41,
-        Riskfond = 42
+        Riskfond = 42,
+        // Written from 067's SeSpecialConditionTexts: Ingen is no category (0, the blank entry of the list); T is
+        // Riskfond under the name that list reads ("T Riskfond"); F1-F11 are new, the numbering follows on.
+        Ingen = 0,
+        T = Riskfond,
+        F1 = 43,
+        F2 = 44,
+        F3 = 45,
+        F4 = 46,
+        F5 = 47,
+        F6 = 48,
+        F7 = 49,
+        F8 = 50,
+        F9 = 51,
+        F10 = 52,
+        F11 = 53
     }
 }
