@@ -4,7 +4,7 @@ using System.Data;
 using System.Data.Common;
 using System.Diagnostics;
 using System.Windows.Forms;
-using DataFetcher = ReportGenerator.DataFetcher;
+using DataFetcher = OPUS.UI.General.DataFetcher;
 
 
 namespace OPUS.UI.General

@@ -129,7 +129,7 @@ namespace OPUS.UI.General
         // Chekcar en special menu-item som är angiven
         public bool CheckMenuItem(int id, bool check)
         {
-            ItemFlags itemflags = check ? ItemFlags.mfChecked : ItemFlags.mfUnChecked;
+            ItemFlags itemflags = check ? ItemFlags.mfChecked : ItemFlags.mfUnchecked;
             return CheckMenuItem(_systemMenuHandle, id, (int)itemflags) == 0;
         }
 

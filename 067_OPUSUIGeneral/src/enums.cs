@@ -22,7 +22,22 @@ namespace OPUS.UI.General
 		/// <summary>
 		/// Number
 		/// </summary>
-		Number
+		Number,
+
+		// The names the designers of 008/018/032/046/055/056/067/068 pass to OPUSErrorProvider.SetFieldType. OPUSErrorProvider
+		// has rules for String and Number only and skips General; these names have no rule of their own, so each
+		// stands for General (not validated).
+		AlfaNum_NoSpace = General, ALPHABETIC_NUMERIC_HYPHEN = General, Character = General, CheckBox = General, Code = General, Combo = General,
+		ComboBox = General, ComboBoxWithErrorProvider = General, Cpr = General, Currency = General, DetectUpperCase = General, Enum = General,
+		FieldNonUpdateable = General, FirstOrLastName = General, ForeignKey = General, Free = General, FreeText = General, Guid = General,
+		Integer = General, IntegerNumber = General, IntegerType = General, IntField = General, KeyField = General, LargeMaxLength = General,
+		LocalizedText = General, LookupField = General, Mandator = General, MandatoryText = General, Missing = General, None = General,
+		Normal = General, NotEmpty = General, Notempty = General, NotEvaluated = General, NumberField = General, Numeric = General,
+		NumericField = General, OneOne = General, Optional = General, Password = General, PropertyMessageBox = General, Regular = General,
+		Select = General, Selection = General, SIFraTraktamente = General, Standard = General, StandardType = General, STRING = General,
+		StringField = General, StringOrNullType = General, StringType = General, TEXT = General, Text = General, TextBox = General,
+		TextBoxBasic = General, TextField = General, TextOrNumericFieldName = General, TimeField = General, Undefined = General, UniversalInt16 = General,
+		USERDEFINED = General, Varchar = General
 	}
 
 	/// <summary>
@@ -85,6 +100,25 @@ namespace OPUS.UI.General
 		PaperSource,
 		PrintDialog,
         TinyFormat
+	}
+
+	/// <summary>
+	/// The setting codes of a print setting group under the names OPUSPrinterSettings reads: the same codes as
+	/// PrintField (070's OpusDBPredef seeds them 1-11 in each PrintType group).
+	/// </summary>
+	public enum PrintSettings
+	{
+		Printer = PrintField.PrinterName,
+		Number = PrintField.Copies,
+		Orientation = PrintField.Landscape,
+		Top = PrintField.TopMargin,
+		Bottom = PrintField.BottomMargin,
+		Left = PrintField.LeftMargin,
+		Right = PrintField.RightMargin,
+		PaperSize = PrintField.PaperSize,
+		PaperSource = PrintField.PaperSource,
+		Dialog = PrintField.PrintDialog,
+		Tiny = PrintField.TinyFormat
 	}
 
 	/// <summary>

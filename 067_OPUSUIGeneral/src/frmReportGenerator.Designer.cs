@@ -1,4 +1,3 @@
-using OPUS.Core;
 
 namespace OPUS.UI.General
 {

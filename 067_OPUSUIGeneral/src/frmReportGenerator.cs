@@ -11,7 +11,6 @@ using Infragistics.Win;
 using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win.UltraWinGrid.ExcelExport;
 
-using OPUS.Core;
 using OPUS.UI.General.Reports;
 
 #endregion
