@@ -407,7 +407,7 @@ namespace Infragistics.Win.UltraWinGrid
             return r;
         }
         public int ColHeaderLines { get; set; } = 1;
-        public string Header { get; set; }
+        public BandHeader Header { get; } = new BandHeader();
         public BandHeader HeaderBand { get; } = new BandHeader();
         public bool HeaderVisible { get; set; }
         public int IndentationBand { get; set; }
