@@ -678,12 +678,18 @@ namespace OPUS.Main
         frameRunMain = 663,
         frmPatientCountyJournal = 664,
         MainForm = 665,
+        // Written from 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the
+        // others are entities that 070 does not register; the first commit gives them no value: theirs are new.
+        NotDefined = None,
+        Access_general = 666,
+        CaptionOnly = 667,
+        PivotGridReport = 668,
         // Entities that 070's upgrade steps register in table PermissionEntity (OpusUpdate.7.3, .13.3); the first
         // commit gives them no value: theirs are new.
-        ClaimXMLSE = 666,
-        StudentJournal_Patients_Edit = 667,
-        StudentJournal_Patients_Create = 668,
-        StudentJournal_Patients_Delete = 669,
-        StudentJournal_Research = 670
+        ClaimXMLSE = 669,
+        StudentJournal_Patients_Edit = 670,
+        StudentJournal_Patients_Create = 671,
+        StudentJournal_Patients_Delete = 672,
+        StudentJournal_Research = 673
     }
 }

@@ -31,6 +31,9 @@ namespace OPUS.Main
         PrintIDLabelAfterSave = 443,
         InvoiceComponentCheck = 444,
         UsePEMessage = 445,
-        OPUS7rpt1401TextDays = 446
+        OPUS7rpt1401TextDays = 446,
+        // 067's OPUSPrinterSettings: a partner computer's print settings for non-local printers (a negative owner).
+        // The first commit gives it no value: new, the next unused number.
+        PartnerNonLocalPrinters = 26
     }
 }
