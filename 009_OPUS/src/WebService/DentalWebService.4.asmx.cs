@@ -331,5 +331,6 @@ namespace OPUS.WebService
 
 
 
+
     }
 }
