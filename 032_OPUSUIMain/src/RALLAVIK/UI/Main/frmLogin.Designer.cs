@@ -1,7 +1,7 @@
-using RALLAVIK.UI.General;
+using OPUS.UI.General;
 using System.Windows.Forms;
 
-namespace RALLAVIK.UI.Main
+namespace OPUS.UI.Main
 {
     partial class frmLogin
     {
@@ -18,29 +18,29 @@ namespace RALLAVIK.UI.Main
         private void InitializeComponent()
         {
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(frmLogin));
-            this.lblUsername = new RALLAVIK.UI.General.RallavikLabel();
-            this.txtUsername = new RALLAVIK.UI.General.RallavikTextBox();
-            this.txtPassword = new RALLAVIK.UI.General.RallavikTextBox();
-            this.lblPassword = new RALLAVIK.UI.General.RallavikLabel();
-            this.cmdOptions = new RALLAVIK.UI.General.RallavikButton();
-            this.lblDomain = new RALLAVIK.UI.General.RallavikLabel();
-            this.lblDatabaseServer = new RALLAVIK.UI.General.RallavikLabel();
-            this.lblDatabase = new RALLAVIK.UI.General.RallavikLabel();
-            this.cboDatabase = new RALLAVIK.UI.General.RallavikComboBox();
-            this.cmdOk = new RALLAVIK.UI.General.RallavikButton();
-            this.cmdCancel = new RALLAVIK.UI.General.RallavikButton();
-            this.grpUserInformation = new RALLAVIK.UI.General.RallavikGroupBox();
-            this.lblToLoginWithPKIInsertCard = new RALLAVIK.UI.General.RallavikLabel();
-            this.cboDomain = new RALLAVIK.UI.General.RallavikComboBox();
-            this.grpServerSettings = new RALLAVIK.UI.General.RallavikGroupBox();
-            this.cmdGetDatabaseServers = new RALLAVIK.UI.General.RallavikButton();
-            this.cboDatabaseServer = new RALLAVIK.UI.General.RallavikComboBox();
-            this.cmdGetDatabases = new RALLAVIK.UI.General.RallavikButton();
-            this.cmdCreateDB = new RALLAVIK.UI.General.RallavikButton();
-            this.chkUpdateLicense = new RALLAVIK.UI.General.RallavikCheckBox();
+            this.lblUsername = new OPUS.UI.General.OpusLabel();
+            this.txtUsername = new OPUS.UI.General.OpusTextBox();
+            this.txtPassword = new OPUS.UI.General.OpusTextBox();
+            this.lblPassword = new OPUS.UI.General.OpusLabel();
+            this.cmdOptions = new OPUS.UI.General.OpusButton();
+            this.lblDomain = new OPUS.UI.General.OpusLabel();
+            this.lblDatabaseServer = new OPUS.UI.General.OpusLabel();
+            this.lblDatabase = new OPUS.UI.General.OpusLabel();
+            this.cboDatabase = new OPUS.UI.General.OpusComboBox();
+            this.cmdOk = new OPUS.UI.General.OpusButton();
+            this.cmdCancel = new OPUS.UI.General.OpusButton();
+            this.grpUserInformation = new OPUS.UI.General.OpusGroupBox();
+            this.lblToLoginWithPKIInsertCard = new OPUS.UI.General.OpusLabel();
+            this.cboDomain = new OPUS.UI.General.OpusComboBox();
+            this.grpServerSettings = new OPUS.UI.General.OpusGroupBox();
+            this.cmdGetDatabaseServers = new OPUS.UI.General.OpusButton();
+            this.cboDatabaseServer = new OPUS.UI.General.OpusComboBox();
+            this.cmdGetDatabases = new OPUS.UI.General.OpusButton();
+            this.cmdCreateDB = new OPUS.UI.General.OpusButton();
+            this.chkUpdateLicense = new OPUS.UI.General.OpusCheckBox();
             this.statusStrip = new System.Windows.Forms.StatusStrip();
             this.lblServerSettings = new System.Windows.Forms.ToolStripStatusLabel();
-            this.chkEmergencyEntrance = new RALLAVIK.UI.General.RallavikCheckBox();
+            this.chkEmergencyEntrance = new OPUS.UI.General.OpusCheckBox();
             ((System.ComponentModel.ISupportInitialize)(this.errorProvider)).BeginInit();
             this.grpUserInformation.SuspendLayout();
             this.grpServerSettings.SuspendLayout();
@@ -64,21 +64,21 @@ namespace RALLAVIK.UI.Main
             // txtUsername
             // 
             this.errorProvider.SetAllowEmpty(this.txtUsername, false);
-            this.txtUsername.DataBindings.Add(new System.Windows.Forms.Binding("Text", global::RALLAVIK.UI.Main.Properties.Settings.Default, "frmLogin_txtUsername_Text", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
-            this.errorProvider.SetFieldType(this.txtUsername, RALLAVIK.UI.General.FieldType.TextBoxBasic);
+            this.txtUsername.DataBindings.Add(new System.Windows.Forms.Binding("Text", global::OPUS.UI.Main.Properties.Settings.Default, "frmLogin_txtUsername_Text", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.errorProvider.SetFieldType(this.txtUsername, OPUS.UI.General.FieldType.TextBoxBasic);
             this.txtUsername.Location = new System.Drawing.Point(128, 22);
             this.errorProvider.SetMaxSize(this.txtUsername, 50);
             this.errorProvider.SetMinSize(this.txtUsername, 0);
             this.txtUsername.Name = "txtUsername";
             this.txtUsername.Size = new System.Drawing.Size(189, 20);
             this.txtUsername.TabIndex = 1;
-            this.txtUsername.Text = global::RALLAVIK.UI.Main.Properties.Settings.Default.frmLogin_txtUsername_Text;
+            this.txtUsername.Text = global::OPUS.UI.Main.Properties.Settings.Default.frmLogin_txtUsername_Text;
             this.txtUsername.TextChanged += new System.EventHandler(this.txtUsername_TextChanged);
             // 
             // txtPassword
             // 
             this.errorProvider.SetAllowEmpty(this.txtPassword, false);
-            this.errorProvider.SetFieldType(this.txtPassword, RALLAVIK.UI.General.FieldType.TextBoxBasic);
+            this.errorProvider.SetFieldType(this.txtPassword, OPUS.UI.General.FieldType.TextBoxBasic);
             this.txtPassword.Location = new System.Drawing.Point(128, 49);
             this.txtPassword.MaxLength = 50;
             this.errorProvider.SetMaxSize(this.txtPassword, 50);
@@ -145,8 +145,8 @@ namespace RALLAVIK.UI.Main
             // cboDatabase
             // 
             this.errorProvider.SetAllowEmpty(this.cboDatabase, false);
-            this.cboDatabase.DataBindings.Add(new System.Windows.Forms.Binding("Text", global::RALLAVIK.UI.Main.Properties.Settings.Default, "frmLogin_cbDatabase_Text", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
-            this.errorProvider.SetFieldType(this.cboDatabase, RALLAVIK.UI.General.FieldType.ComboBox);
+            this.cboDatabase.DataBindings.Add(new System.Windows.Forms.Binding("Text", global::OPUS.UI.Main.Properties.Settings.Default, "frmLogin_cbDatabase_Text", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.errorProvider.SetFieldType(this.cboDatabase, OPUS.UI.General.FieldType.ComboBox);
             this.cboDatabase.IntegralHeight = false;
             this.cboDatabase.Location = new System.Drawing.Point(128, 59);
             this.errorProvider.SetMaxSize(this.cboDatabase, 0);
@@ -154,7 +154,7 @@ namespace RALLAVIK.UI.Main
             this.cboDatabase.Name = "cboDatabase";
             this.cboDatabase.Size = new System.Drawing.Size(189, 21);
             this.cboDatabase.TabIndex = 4;
-            this.cboDatabase.Text = global::RALLAVIK.UI.Main.Properties.Settings.Default.frmLogin_cbDatabase_Text;
+            this.cboDatabase.Text = global::OPUS.UI.Main.Properties.Settings.Default.frmLogin_cbDatabase_Text;
             this.cboDatabase.SelectedIndexChanged += new System.EventHandler(this.cboDatabase_SelectedIndexChanged);
             this.cboDatabase.Leave += new System.EventHandler(this.cboDatabase_Leave);
             // 
@@ -217,8 +217,8 @@ namespace RALLAVIK.UI.Main
             // cboDomain
             // 
             this.errorProvider.SetAllowEmpty(this.cboDomain, true);
-            this.cboDomain.DataBindings.Add(new System.Windows.Forms.Binding("Text", global::RALLAVIK.UI.Main.Properties.Settings.Default, "frmLogin_txtDomain_Text", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
-            this.errorProvider.SetFieldType(this.cboDomain, RALLAVIK.UI.General.FieldType.ComboBox);
+            this.cboDomain.DataBindings.Add(new System.Windows.Forms.Binding("Text", global::OPUS.UI.Main.Properties.Settings.Default, "frmLogin_txtDomain_Text", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.errorProvider.SetFieldType(this.cboDomain, OPUS.UI.General.FieldType.ComboBox);
             this.cboDomain.IntegralHeight = false;
             this.cboDomain.Location = new System.Drawing.Point(129, 77);
             this.errorProvider.SetMaxSize(this.cboDomain, 0);
@@ -226,7 +226,7 @@ namespace RALLAVIK.UI.Main
             this.cboDomain.Name = "cboDomain";
             this.cboDomain.Size = new System.Drawing.Size(188, 21);
             this.cboDomain.TabIndex = 5;
-            this.cboDomain.Text = global::RALLAVIK.UI.Main.Properties.Settings.Default.frmLogin_txtDomain_Text;
+            this.cboDomain.Text = global::OPUS.UI.Main.Properties.Settings.Default.frmLogin_txtDomain_Text;
             this.cboDomain.SelectedIndexChanged += new System.EventHandler(this.cboDomain_SelectedIndexChanged);
             // 
             // grpServerSettings
@@ -261,8 +261,8 @@ namespace RALLAVIK.UI.Main
             // cboDatabaseServer
             // 
             this.errorProvider.SetAllowEmpty(this.cboDatabaseServer, true);
-            this.cboDatabaseServer.DataBindings.Add(new System.Windows.Forms.Binding("Text", global::RALLAVIK.UI.Main.Properties.Settings.Default, "frmLogin_txtDatabaseServer_Text", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
-            this.errorProvider.SetFieldType(this.cboDatabaseServer, RALLAVIK.UI.General.FieldType.ComboBox);
+            this.cboDatabaseServer.DataBindings.Add(new System.Windows.Forms.Binding("Text", global::OPUS.UI.Main.Properties.Settings.Default, "frmLogin_txtDatabaseServer_Text", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.errorProvider.SetFieldType(this.cboDatabaseServer, OPUS.UI.General.FieldType.ComboBox);
             this.cboDatabaseServer.FormattingEnabled = true;
             this.cboDatabaseServer.IntegralHeight = false;
             this.cboDatabaseServer.Location = new System.Drawing.Point(128, 30);
@@ -272,7 +272,7 @@ namespace RALLAVIK.UI.Main
             this.cboDatabaseServer.Size = new System.Drawing.Size(190, 21);
             this.cboDatabaseServer.Sorted = true;
             this.cboDatabaseServer.TabIndex = 1;
-            this.cboDatabaseServer.Text = global::RALLAVIK.UI.Main.Properties.Settings.Default.frmLogin_txtDatabaseServer_Text;
+            this.cboDatabaseServer.Text = global::OPUS.UI.Main.Properties.Settings.Default.frmLogin_txtDatabaseServer_Text;
             this.cboDatabaseServer.SelectedIndexChanged += new System.EventHandler(this.cboDatabaseServer_SelectedIndexChanged);
             this.cboDatabaseServer.Leave += new System.EventHandler(this.cboDatabaseServer_Leave);
             // 
