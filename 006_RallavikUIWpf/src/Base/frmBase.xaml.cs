@@ -80,7 +80,7 @@ namespace Rallavik.UI.Wpf.Base
                 // information rather than as an error.
                 if (oe.ExceptionType == OpusExceptionType.ApplicationException && (Int32)oe.ExceptionSubType == 11100)
                 {
-                    h.Process(ex, "Meddelande från försäkringskassan:        ", Severity.Informational);
+                    h.Process(ex, "Meddelande från försäkringskassan:        ", Severity.Information);
                 }
                 else if (oe.ExceptionType == OpusExceptionType.OutOfRange)
                 {

@@ -21,7 +21,7 @@ namespace Rallavik.UI.Wpf.Windows
     /// <summary>
     /// Interaction logic for frmInsuranceSettlementList.xaml
     /// </summary>
-    public partial class frmInsuranceSettlementList : frmBase
+    public partial class frmInsuranceSettlementList : Rallavik.UI.Wpf.Base.frmBase
     {
         /// <summary>
         /// Master list of every fetched row; the grid shows a copy, but both hold the same objects,

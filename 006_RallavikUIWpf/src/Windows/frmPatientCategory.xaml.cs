@@ -19,7 +19,7 @@ namespace Rallavik.UI.Wpf.Windows
     /// <summary>
     /// Interaction logic for frmPatientCategory.xaml
     /// </summary>
-    public partial class frmPatientCategory : frmBase
+    public partial class frmPatientCategory : Rallavik.UI.Wpf.Base.frmBase
     {
         private DataSet ds;
         private List<CboItemOpus> Selected = new List<CboItemOpus>();
