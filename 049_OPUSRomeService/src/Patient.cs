@@ -1,13 +1,7 @@
 using System;
 using OPUS.Global;
 using OPUS.Data.Main;
-using Rallavik.BusinessLogic.General.Component;
-using Rallavik.BusinessLogic.General.Component.Parameter;
 using System.Data;
-using Opus.Data.General.Component;
-using Opus.Base;
-using Opus.Data.Instrument;
-using HTMLReportBaseClasses = OPUS.UI.General.HTMLReportBaseClasses;
 using OPUS.UI.General;
 
 namespace OPUS.Rome.Service

@@ -5,7 +5,6 @@ using System.Drawing;
 using OPUS.UI.General;
 using OPUS.General;
 using OPUS.Main;
-using OPUS.Data.Main.FillFunctions;
 
 namespace OPUS.Rome.Service
 {

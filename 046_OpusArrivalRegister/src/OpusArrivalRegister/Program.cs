@@ -16,7 +16,10 @@ namespace OpusArrivalRegister
         [STAThread]
         static void Main()
         {
-           
+            // Arguments: clinic server database password (App.Run's own order).
+            string[] args = Environment.GetCommandLineArgs();
+            new App().Run(args.Length > 1 ? args[1] : "", args.Length > 2 ? args[2] : "",
+                          args.Length > 3 ? args[3] : "", args.Length > 4 ? args[4] : "");
         }
 
     }

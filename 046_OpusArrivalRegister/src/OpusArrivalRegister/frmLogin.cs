@@ -425,7 +425,7 @@ namespace OpusArrivalRegister
 
                 DBManager dbManager = new DBManager(loginInfo);
                 string[] tempDatabases = null;
-                tempDatabases = dbManager.GetDBs(loginInfo.ServerInstanceName, false);
+                tempDatabases = dbManager.GetDBs();
                 
                 if (tempDatabases != null)
                 {
