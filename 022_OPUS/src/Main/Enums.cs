@@ -105,7 +105,11 @@ namespace OPUS.Main
         // Editions that 070's upgrade steps compare the current build with (OpusDBPredef.2, OpusConvert.5);
         // the first commit gives them no value: theirs are new bits outside General (its fifteen bits are all named).
         FM = 0x80000,
-        HygienistKP = 0x100000
+        HygienistKP = 0x100000,
+        // Names that 068's frmDatabaseManager uses: BuildInternational is the Internal flag; BuildJapanNoChoice
+        // (a Japan build that asks for the database language) has no value in the first commit: new bit, no country maps to it.
+        BuildInternational = Internal,
+        BuildJapanNoChoice = 0x200000
     }
 
     /// <summary>
@@ -124,7 +128,10 @@ namespace OPUS.Main
         Iceland = 0x0040,
         General = 0x7FFF,
         SE = Sweden,
-        UnitedKingdom = 0x0080
+        UnitedKingdom = 0x0080,
+        // Names that 068's frmDatabaseManager leaves out of its country list: no country and all countries.
+        Undefined = None,
+        AllCountries = General
     }
 
     [Serializable]
