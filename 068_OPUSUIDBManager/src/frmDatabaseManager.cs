@@ -218,7 +218,7 @@ namespace OPUS.UI.DBManager
                 var country = (OpusCountry)cnt;
                 if ((country != OpusCountry.Undefined) && (country != OpusCountry.AllCountries))
                 {
-                    var item = new CboObjectItemOpus(country.GetCountry(), country);
+                    var item = new CboObjectItemOpus(OPUS.General.Functions.GetCountry(country), country);
                     countryList.Add(item);
                 }
             }
@@ -230,7 +230,7 @@ namespace OPUS.UI.DBManager
             {
                 int index = -1;
                 int j = 0;
-                var currentCountry = _opusApplication.Build.GetCountry();
+                var currentCountry = OPUS.General.Functions.GetCountry(_opusApplication.Build);
                 foreach (var country in cboCountry.Items)
                 {
                     if ((OpusCountry)((CboObjectItemOpus)country).Value == currentCountry)
@@ -361,7 +361,7 @@ namespace OPUS.UI.DBManager
                 DBStatus dBStatus = DBStatus.OK;
                 bool folderCreated = false;
 
-                OpusBuild build = ((OpusCountry)cboCountry.SelectedValue).GetBuild();
+                OpusBuild build = OPUS.General.Functions.GetBuild((OpusCountry)cboCountry.SelectedValue);
                 string culture = "";
                 // The Japan build without a fixed language asks for the culture in a dialog. For
                 // every other build the culture comes from the build's country. It must be set on
@@ -373,7 +373,7 @@ namespace OPUS.UI.DBManager
                 }
                 else
                 {
-                    culture = build.GetCountry().GetCulture();
+                    culture = OPUS.General.Functions.GetCulture(OPUS.General.Functions.GetCountry(build));
                 }
                 _loginInfo.DBCulture = culture;
 
