@@ -1,5 +1,5 @@
 Imports OPUS.UI.DBTool
-Namespace Global.RALLAVIK.UI.DBTool
+Namespace Global.OPUS.UI.DBTool
 Partial Class frmMain
 #Region "Windows Form Designer generated code "
 	Private components As System.ComponentModel.IContainer

@@ -1,9 +1,9 @@
 Imports OPUS.UI.DBTool
-Imports RALLAVIK.General
-Imports RALLAVIK.UI.General
-Imports RALLAVIK.DataAccess
+Imports OPUS.General
+Imports OPUS.UI.General
+Imports OPUS.DataAccess
 
-Namespace Global.RALLAVIK.UI.DBTool
+Namespace Global.OPUS.UI.DBTool
 ''' <summary>
 ''' MDI main window. Each menu item opens a child window or dialog bound to the current login. Which
 ''' items are visible is decided at load from registry entries and installed services.
@@ -11,13 +11,13 @@ Namespace Global.RALLAVIK.UI.DBTool
 Public Class frmMain
         Inherits frmBase
 
-    Private services As RALLAVIK.DataAccess.DBManager = Nothing
+    Private services As OPUS.DataAccess.DBManager = Nothing
 
     ''' <summary>
     ''' Holds the login passed to every window this form opens. Login replaces its contents after a
     ''' new sign-in.
     ''' </summary>
-    Private WithEvents _bRallavikDatabaseTool As BRallavikDatabaseTool = Nothing
+    Private WithEvents _bRallavikDatabaseTool As BOpusDatabaseTool = Nothing
 
     Public Sub New()
         MyBase.New()
@@ -29,7 +29,7 @@ Public Class frmMain
         ' _bRallavikDatabaseTool.
         Translate()
 
-        _bRallavikDatabaseTool = New BRallavikDatabaseTool(DatabaseTool.LoginInfo)
+        _bRallavikDatabaseTool = New BOpusDatabaseTool(DatabaseTool.LoginInfo)
 
     End Sub
 
@@ -130,7 +130,7 @@ Public Class frmMain
         Me.Refresh()
 
         ' Show "Reset User" window for user "Rallavik"
-        Dim frm As New frmReset(_bRallavikDatabaseTool.LoginInfo, frmReset.EnumResetType.RallavikUser)
+        Dim frm As New frmReset(_bRallavikDatabaseTool.LoginInfo, frmReset.EnumResetType.OpusUser)
 
         frm.MdiParent = Me
         frm.Show()
@@ -213,7 +213,7 @@ ErrorHandler:
     End Sub
 
     Private Sub ShowMenuDeleteEvlevanUser()
-        Dim strRegistry As String = RALLAVIK.General.RallavikRegistry.ReadLocalMachine("Software\Microsoft\Windows\CurrentVersion\App Paths\EvlevanLT.exe", "Path")
+        Dim strRegistry As String = OPUS.General.OpusRegistry.ReadLocalMachine("Software\Microsoft\Windows\CurrentVersion\App Paths\EvlevanLT.exe", "Path")
         If strRegistry <> "" Then
             mnuDeleteEvlevanUser.Visible = True
         End If
@@ -222,7 +222,7 @@ ErrorHandler:
     Private Sub ShowMenuNewKassadagbokDatabase()
         Dim strRegistry As String
 
-        strRegistry = RALLAVIK.General.RallavikRegistry.ReadLocalMachine("Software\Microsoft\Windows\CurrentVersion\App Paths\Kassadagbok.exe", "Path")
+        strRegistry = OPUS.General.OpusRegistry.ReadLocalMachine("Software\Microsoft\Windows\CurrentVersion\App Paths\Kassadagbok.exe", "Path")
 
         ' Show Kassadagbok option if path Is found
         If strRegistry <> "" Then
@@ -240,13 +240,13 @@ ErrorHandler:
         mnuCreateRallavikLabDatabase.Visible = False
 
         ' Open using ODBC source
-        strRegistry = RALLAVIK.General.RallavikRegistry.ReadCurrentUser("Software\VB and VBA Program Settings\Rallavik Lab\ODBC", "Database")
+        strRegistry = OPUS.General.OpusRegistry.ReadCurrentUser("Software\VB and VBA Program Settings\Rallavik Lab\ODBC", "Database")
 
         ' Show Rallavik Lab option if path Is found
         If strRegistry <> "" Then
             mnuCreateRallavikLabDatabase.Visible = True
         Else
-            strRegistry = RALLAVIK.General.RallavikRegistry.ReadLocalMachine("Software\Microsoft\Windows\CurrentVersion\App Paths\Rallavik Lab.exe", "Path")
+            strRegistry = OPUS.General.OpusRegistry.ReadLocalMachine("Software\Microsoft\Windows\CurrentVersion\App Paths\Rallavik Lab.exe", "Path")
             ' Show Rallavik Lab option if path Is found
             If strRegistry <> "" Then
                 mnuCreateRallavikLabDatabase.Visible = True
@@ -316,34 +316,34 @@ ErrorHandler:
     Private Sub mnuCreateRallavikDentalDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCreateRallavikDentalDatabase.Click
         Me.Refresh()
 
-        CreateDatabase(RALLAVIK.UI.DBManager.frmDatabaseManager.DataBaseType.ODBase)
+        CreateDatabase(OPUS.UI.DBManager.frmDatabaseManager.DataBaseType.Opus60)
     End Sub
 
     Private Sub mnuCreateKassaDagbokDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCreateKassaDagbokDatabase.Click
         Me.Refresh()
 
-        CreateDatabase(RALLAVIK.UI.DBManager.frmDatabaseManager.DataBaseType.KDBase)
+        CreateDatabase(OPUS.UI.DBManager.frmDatabaseManager.DataBaseType.Kassadagbok)
     End Sub
 
     Private Sub mnuCreateRallavikLabDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCreateRallavikLabDatabase.Click
         Me.Refresh()
 
         ' Show create database form
-        CreateDatabase(RALLAVIK.UI.DBManager.frmDatabaseManager.DataBaseType.OLBase)
+        CreateDatabase(OPUS.UI.DBManager.frmDatabaseManager.DataBaseType.OpusLab)
     End Sub
 
     ''' <summary>
     ''' An exception while building or showing the dialog is traced, and the method returns False.
     ''' </summary>
-    Private Function CreateDatabase(ByVal dbType As RALLAVIK.UI.DBManager.frmDatabaseManager.DataBaseType) As Boolean
+    Private Function CreateDatabase(ByVal dbType As OPUS.UI.DBManager.frmDatabaseManager.DataBaseType) As Boolean
         Dim blnCreateDatabase As Boolean = False
 
         Try
             ' Show create database form
-            Dim frmDatabaseManager As RALLAVIK.UI.DBManager.frmDatabaseManager = Nothing
+            Dim frmDatabaseManager As OPUS.UI.DBManager.frmDatabaseManager = Nothing
 
             ' Show create database form
-            frmDatabaseManager = New RALLAVIK.UI.DBManager.frmDatabaseManager(_bRallavikDatabaseTool.LoginInfo, RALLAVIK.UI.DBTool.DatabaseTool.App, dbType)
+            frmDatabaseManager = New OPUS.UI.DBManager.frmDatabaseManager(_bRallavikDatabaseTool.LoginInfo, DatabaseTool.App, dbType)
 
             ' Specify default folder
             frmDatabaseManager.DefaultFolder = DatabaseTool.GetDefaultDataPath
@@ -412,7 +412,7 @@ ErrorHandler:
     ''' restart, so the menu check marks change only on that path.
     ''' </summary>
     Private Sub BoostSQLServer(Optional ByVal bHigh As Boolean = False)
-        Dim rallavikTool As BRallavikDatabaseTool = Nothing
+        Dim rallavikTool As BOpusDatabaseTool = Nothing
         Dim strCurrent As String = ""
         Dim serviceStat As Integer = 0
         Dim strResult As String = ""
@@ -421,7 +421,7 @@ ErrorHandler:
         Cursor.Current = Cursors.WaitCursor
 
         ' Set boost on SQL Server
-        rallavikTool = New BRallavikDatabaseTool(_bRallavikDatabaseTool.LoginInfo)
+        rallavikTool = New BOpusDatabaseTool(_bRallavikDatabaseTool.LoginInfo)
 
         ' Initialize server (set database to master)
         rallavikTool.InitializeConnection(_bRallavikDatabaseTool.LoginInfo.DatabaseName, _bRallavikDatabaseTool.LoginInfo.DbUserName, _bRallavikDatabaseTool.LoginInfo.DbPassword, _bRallavikDatabaseTool.LoginInfo.ServerInstanceName, _bRallavikDatabaseTool.LoginInfo.IntegratedSecurity)
@@ -549,19 +549,6 @@ ErrorHandler:
         End Try
     End Sub
 
-    ' Open new window
-    Private Sub RALLAVIKServiceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RALLAVIKServiceToolStripMenuItem.Click
-        Me.Refresh()
-
-        Dim frm As DBTools.frmRALLAVIKService = Nothing
-
-        frm = New DBTools.frmRALLAVIKService
-
-        frm.MdiParent = Me
-        frm.Show()
-        Me.Refresh()
-    End Sub
-
     Private Sub ShowRALLAVIKService()
         ' Initialize RALLAVIKService menu to false
         RALLAVIKServiceToolStripMenuItem.Visible = False
@@ -580,7 +567,7 @@ ErrorHandler:
             ' then the loop ends.
             If ser.ServiceName.ToUpper = "OPUSSERVICE" Then
                 ' Check version
-                strException = RALLAVIK.General.RallavikRegistry.ReadLocalMachine("SOFTWARE\\Microsoft\\Windows\\CurrentVersion\\App Paths\\RallavikService.exe", "")
+                strException = OPUS.General.OpusRegistry.ReadLocalMachine("SOFTWARE\\Microsoft\\Windows\\CurrentVersion\\App Paths\\RallavikService.exe", "")
                 ' The default value of an App Paths key holds the full path of the executable. Any
                 ' failure here, such as no path or no version coming back, throws out of this
                 ' method. frmMain_Load then skips its remaining setup steps.
@@ -604,7 +591,7 @@ ErrorHandler:
     ''' </summary>
     Private Function CheckSmos(ByVal loginInfo As LoginInfo) As Boolean
         'This piece of codes checks Microsoft.SqlServer.Smo.dll assembly version before proceeding to other forms.
-        services = New RALLAVIK.DataAccess.DBManager(loginInfo)
+        services = New OPUS.DataAccess.DBManager(loginInfo)
 
         ' The first two characters of the version string are taken as the major version, e.g.
         ' "10.50.1600" gives 10. A one-digit major version leaves a dot in the two characters, and
@@ -614,12 +601,12 @@ ErrorHandler:
 
         'check SMO assembly version
         If smoAssembly.CheckSmoAssemblyVersion(10, 0) = False Then
-            RALLAVIK.UI.General.UserMessage.ShowWarning(My.Resources.resSmoFunctionNotAvailable)
+            OPUS.UI.General.UserMessage.ShowWarning(My.Resources.resSmoFunctionNotAvailable)
             Return False
         Else
             'check if the sql server is Sql 2008
             If sqlVersion <> 10 Then 'Sql 2008
-                RALLAVIK.UI.General.UserMessage.ShowWarning(My.Resources.resSmoFunctionOnlyAvailableFor2008)
+                OPUS.UI.General.UserMessage.ShowWarning(My.Resources.resSmoFunctionOnlyAvailableFor2008)
                 Return False
             Else
                 Return True
