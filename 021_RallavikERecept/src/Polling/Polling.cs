@@ -3,7 +3,6 @@ using OPUS.BusinessLogic.Interfaces;
 using System.Globalization;
 using OPUS.Global;
 using OPUS.General;
-using OPUS.BusinessLogic.Entities.Clinical.Patient.Vitalis;
 using System.Threading;
 
 namespace Rallavik.ERecept.Polling
