@@ -30,6 +30,11 @@ namespace OPUS.Main
         QuavoRo = 23,
         Drataren = 24,
         SJUKINTYGM = 25,
-        TRIO = 26
+        TRIO = 26,
+        // Added for 039's Evlevan.Main (cash day-book): used there, standing nowhere; values new.
+        economySwedenTandOrtopedi = 27,
+        economySwedenLANVIVIOFunk = 28,
+        economySwedenOrtopedi = 29,
+        economySwedenLANVIVIO = 30
     }
 }
