@@ -1,4 +1,4 @@
-Namespace RALLAVIK.Kassa
+Namespace OPUS.Kassa
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmBestKvittojournal
 #Region "Windows Form Designer generated code "
@@ -19,9 +19,9 @@ Partial Class frmBestKvittojournal
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Public WithEvents cmdStang As RALLAVIK.UI.General.RallavikButton
-    Public WithEvents cmdSkrivut As RALLAVIK.UI.General.RallavikButton
-    Public WithEvents cmdForhandsgranska As RALLAVIK.UI.General.RallavikButton
+    Public WithEvents cmdStang As OPUS.UI.General.OpusButton
+    Public WithEvents cmdSkrivut As OPUS.UI.General.OpusButton
+    Public WithEvents cmdForhandsgranska As OPUS.UI.General.OpusButton
     Public WithEvents lblDatumTom As System.Windows.Forms.Label
     Public WithEvents lblDatumfrom As System.Windows.Forms.Label
     'NOTE: The following procedure is required by the Windows Form Designer
@@ -30,13 +30,13 @@ Partial Class frmBestKvittojournal
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-        Me.cmdStang = New RALLAVIK.UI.General.RallavikButton()
-        Me.cmdSkrivut = New RALLAVIK.UI.General.RallavikButton()
-        Me.cmdForhandsgranska = New RALLAVIK.UI.General.RallavikButton()
+        Me.cmdStang = New OPUS.UI.General.OpusButton()
+        Me.cmdSkrivut = New OPUS.UI.General.OpusButton()
+        Me.cmdForhandsgranska = New OPUS.UI.General.OpusButton()
         Me.lblDatumTom = New System.Windows.Forms.Label()
         Me.lblDatumfrom = New System.Windows.Forms.Label()
-        Me.SSDateComboTom = New RALLAVIK.UI.General.RallavikDateTimePickerNullable()
-        Me.SSDateComboFrom = New RALLAVIK.UI.General.RallavikDateTimePickerNullable()
+        Me.SSDateComboTom = New OPUS.UI.General.OpusDateTimePickerNullable()
+        Me.SSDateComboFrom = New OPUS.UI.General.OpusDateTimePickerNullable()
         CType(Me.ErrorProvider, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -150,8 +150,8 @@ Partial Class frmBestKvittojournal
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents SSDateComboTom As RALLAVIK.UI.General.RallavikDateTimePickerNullable
-    Friend WithEvents SSDateComboFrom As RALLAVIK.UI.General.RallavikDateTimePickerNullable
+    Friend WithEvents SSDateComboTom As OPUS.UI.General.OpusDateTimePickerNullable
+    Friend WithEvents SSDateComboFrom As OPUS.UI.General.OpusDateTimePickerNullable
 #End Region 
 End Class
 End Namespace

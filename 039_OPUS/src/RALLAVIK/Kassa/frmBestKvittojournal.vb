@@ -1,8 +1,8 @@
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
-Namespace RALLAVIK.Kassa
+Namespace OPUS.Kassa
 Friend Class frmBestKvittojournal
-	Inherits RALLAVIK.UI.General.frmBase
+	Inherits OPUS.UI.General.frmBase
      
 	''' <summary>
 	''' Set from the pickers on every preview or print, so these hold the dates last used.
@@ -84,7 +84,7 @@ Friend Class frmBestKvittojournal
                 ReportKvittojournalLANVIVIO.Kstansvar.Text = gsCostCenter
                 ReportKvittojournalLANVIVIO.Namn.Text = gsName
                 ReportKvittojournalLANVIVIO.txtUtdatum.Text = VB6.Format(Now, "short date")
-                RALLAVIK.UI.General.PrintUI.PrintReport(ReportKvittojournalLANVIVIO, RALLAVIK.UI.General.PrintType.Kvittojournal)
+                OPUS.UI.General.PrintUI.PrintReport(ReportKvittojournalLANVIVIO, OPUS.UI.General.PrintType.Kvittojournal)
             Case Else
                 ReportKvittojournal.Restart()
                 ReportKvittojournal.Datumfrom.Text = sDatumFrom
@@ -105,7 +105,7 @@ Friend Class frmBestKvittojournal
                 End Select
                 ReportKvittojournal.Kstansvar.Text = gsCostCenter
                 ReportKvittojournal.Namn.Text = gsName
-                RALLAVIK.UI.General.PrintUI.PrintReport(ReportKvittojournal, RALLAVIK.UI.General.PrintType.Kvittojournal)
+                OPUS.UI.General.PrintUI.PrintReport(ReportKvittojournal, OPUS.UI.General.PrintType.Kvittojournal)
 		End Select
 	End Sub
 	

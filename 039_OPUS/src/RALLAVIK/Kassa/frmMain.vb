@@ -2,37 +2,17 @@ Option Strict Off
 Option Explicit On
 
 Imports ActiveReports.Document
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports Rallavik.Common
-Imports RALLAVIK.Kassa.Proxies
+Imports OPUS.Kassa.Proxies
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
-Namespace RALLAVIK.Kassa
+Namespace OPUS.Kassa
 Partial Friend Class frmMain
-    Inherits RALLAVIK.UI.General.frmBase
+    Inherits OPUS.UI.General.frmBase
 
-    Dim iKontoNr As Integer
-    Dim iKvittoNr As Integer
-
-    Public sSenasteSql As String
-    Dim sUrval As String
-
-    ''' <summary>
-    ''' Running totals of the listed amounts, set back to 0 by each loader before its rows are read.
-    ''' </summary>
-    Dim dblPlus As Double
-    Dim dblMinus As Double
-
-    Private intLoadedFilter As Integer
-
-#Region " Items added by Partial classes"
-    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
-    Friend WithEvents SSDateComboTom As RALLAVIK.UI.General.RallavikDateTimePickerNullable
-    Friend WithEvents SSDateComboFrom As RALLAVIK.UI.General.RallavikDateTimePickerNullable
-    Friend WithEvents dgvJournal As RALLAVIK.UI.General.RallavikDataGridView
-#End Region
-
+    ' The fields of this piece (iKontoNr ... dgvJournal) are declared once, in OPUS/Kassa/frmMain.vb.
     Private Sub LaddaKonto()
         On Error GoTo LaddaKontoError
 
@@ -70,7 +50,7 @@ Partial Friend Class frmMain
         Dim oRs As New ADODB.Recordset
         ' The static cursor is needed because RecordCount sets the progress bar maximum, and a
         ' forward-only cursor reports -1 there.
-        oRs.Open(strSQL, Evlevan.ConnRallavik, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        oRs.Open(strSQL, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
         Dim dt As DataTable = GetDataTable(oRs)
 
@@ -239,7 +219,7 @@ LaddaKontoError:
         strSQL = strSQL & "order by transid"
 
         Dim oRs As New ADODB.Recordset
-        oRs.Open(strSQL, Evlevan.ConnRallavik, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        oRs.Open(strSQL, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
         Dim dt As DataTable = GetDataTable(oRs)
 
@@ -357,7 +337,7 @@ LaddaKvittoError:
         End If
 
         Dim oRs As New ADODB.Recordset
-        oRs.Open(strSQL, Evlevan.ConnRallavik, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        oRs.Open(strSQL, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
 
         Dim dt As DataTable = GetDataTable(oRs)

@@ -1,4 +1,4 @@
-Namespace RALLAVIK.Kassa
+Namespace OPUS.Kassa
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmOverforingsval
 #Region "Windows Form Designer generated code "
@@ -22,15 +22,15 @@ Partial Class frmOverforingsval
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.
-	Public WithEvents cmdOk As RALLAVIK.UI.General.RallavikButton
-	Public WithEvents cmdCancel As RALLAVIK.UI.General.RallavikButton
+	Public WithEvents cmdOk As OPUS.UI.General.OpusButton
+	Public WithEvents cmdCancel As OPUS.UI.General.OpusButton
 	Public WithEvents txtOverforing As System.Windows.Forms.TextBox
 	Public WithEvents Label1 As System.Windows.Forms.Label
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container()
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-		Me.cmdOk = New RALLAVIK.UI.General.RallavikButton
-		Me.cmdCancel = New RALLAVIK.UI.General.RallavikButton
+		Me.cmdOk = New OPUS.UI.General.OpusButton
+		Me.cmdCancel = New OPUS.UI.General.OpusButton
 		Me.txtOverforing = New System.Windows.Forms.TextBox
 		Me.Label1 = New System.Windows.Forms.Label
 		CType(Me.ErrorProvider, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -61,7 +61,7 @@ Partial Class frmOverforingsval
 		Me.ErrorProvider.SetAllowEmpty(Me.txtOverforing, True)
 		Me.txtOverforing.BackColor = System.Drawing.SystemColors.Window
 		Me.txtOverforing.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me.txtOverforing, RALLAVIK.UI.General.FieldType.LöpNummer)
+		Me.ErrorProvider.SetFieldType(Me.txtOverforing, OPUS.UI.General.FieldType.LöpNummer)
 		Me.txtOverforing.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtOverforing.Location = New System.Drawing.Point(160, 44)
 		Me.txtOverforing.MaxLength = 0

@@ -1,9 +1,9 @@
 Option Strict Off
 Option Explicit On
 
-Namespace RALLAVIK.Kassa
+Namespace OPUS.Kassa
 Friend Class frmOverforingsval
-	Inherits RALLAVIK.UI.General.frmBase
+	Inherits OPUS.UI.General.frmBase
 	
 	
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click

@@ -1,4 +1,4 @@
-Namespace RALLAVIK.Kassa
+Namespace OPUS.Kassa
 Module modCommon
 
     Function IsBellaren() As Boolean
@@ -10,10 +10,10 @@ Module modCommon
         'Når dette er udført skal funktionen ikke benyttes længere, men
         'i stedet kigges der på GUIConfiguration.UseVAT og GUIConfiguration.VATPercent
         '---------------------------------------------------------------------------------------
-        Dim og As RALLAVIK.Global.RallavikGlobal = RALLAVIK.Global.RallavikGlobal.Instance
+        Dim og As OPUS.Global.OpusGlobal = OPUS.Global.OpusGlobal.Instance
         ' Only the DK and DKDental countries read the licence; every other country returns False.
-        If og.App.Country = Main.RallavikCountry.DK OrElse og.App.Country = Main.RallavikCountry.DKDental Then
-            Return (CType(og.ActiveBusinessHandler, RALLAVIK.Global.BusinessHandlerBase).BellarenEconomyLicense)
+        If og.App.Country = OPUS.Main.OpusCountry.Denmark OrElse og.App.Country = OPUS.Main.OpusCountry.Denmark Then
+            Return (CType(og.ActiveBusinessHandler, OPUS.Global.BusinessHandlerBase).BellarenEconomyLicense)
         Else
             Return False
         End If
@@ -27,7 +27,7 @@ Module modCommon
 
         ' Single quotes in BLID are doubled so the value stays inside the SQL string literal.
         strSql = "Select AccountName from Account where Accounting_ID = " & _
-           "'" & Replace(CStr(CType(RALLAVIK.Global.RallavikGlobal.Instance.ActiveBusiness, RALLAVIK.Data.Main.BusinessBase).BLID), "'", "''") & _
+           "'" & Replace(CStr(CType(OPUS.Global.OpusGlobal.Instance.ActiveBusiness, OPUS.Data.Main.BusinessBase).BLID), "'", "''") & _
          "' AND ExternNo = " & kontoNo
 
         rsInfo = Evlevan.ConnTemp.Execute(strSql)
@@ -44,7 +44,7 @@ Module modCommon
         Dim rsInfo As ADODB.Recordset
 
         strSql = "SELECT Actorid from BusinessActor where BusinessLicenseid = " & RID
-        rsInfo = Evlevan.ConnRallavik.Execute(strSql)
+        rsInfo = Evlevan.ConnOpus.Execute(strSql)
 
         ' No row and a null Actorid both give 0, so 0 means "no actor".
         If Not rsInfo.EOF Then
@@ -102,14 +102,14 @@ Module modCommon
         End If
     End Function
 
-    Function GetAccountNumberAndName(ByVal economyInternNo As RALLAVIK.Main.EconomiAccountInternNo) As String
+    Function GetAccountNumberAndName(ByVal economyInternNo As OPUS.Main.EconomiAccountInternNo) As String
         Dim strSql As String
         Dim rsInfo As ADODB.Recordset
 
         strSql = "select ExternNo, AccountName FROM Account WHERE Accounting_ID = " & CLng(Evlevan.gsBusinessLicenseID) & " AND InternNo = " & CInt(economyInternNo)
 
         rsInfo = New ADODB.Recordset
-        rsInfo.Open(strSql, Evlevan.ConnRallavik, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        rsInfo.Open(strSql, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
         If Not rsInfo.EOF Then
             ' ExternNo 1000 and AccountName "Cash" give "1000 - Cash"; no matching account gives
@@ -126,14 +126,14 @@ Module modCommon
     ''' <summary>
     ''' Returns AccountID and fills the ByRef number and name from the first matching row.
     ''' </summary>
-    Function GetAccountItem(ByVal economyInternNo As RALLAVIK.Main.EconomiAccountInternNo, ByRef economyExternNo As Integer, ByRef strAccountName As String) As Integer
+    Function GetAccountItem(ByVal economyInternNo As OPUS.Main.EconomiAccountInternNo, ByRef economyExternNo As Integer, ByRef strAccountName As String) As Integer
         Dim strSql As String
         Dim rsInfo As ADODB.Recordset
 
         strSql = "select AccountID, ExternNo, AccountName FROM Account WHERE Accounting_ID = " & CLng(Evlevan.gsBusinessLicenseID) & " AND InternNo = " & CInt(economyInternNo)
 
         rsInfo = New ADODB.Recordset
-        rsInfo.Open(strSql, Evlevan.ConnRallavik, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        rsInfo.Open(strSql, Evlevan.ConnOpus, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
         If Not rsInfo.EOF Then
             strAccountName = rsInfo.Fields("AccountName").Value
