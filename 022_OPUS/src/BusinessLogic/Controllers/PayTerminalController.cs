@@ -395,9 +395,8 @@ namespace OPUS.BusinessLogic.Controllers
             string wrapperName = GetWrapperName(terminalType);
             if (!string.IsNullOrEmpty(wrapperName))
             {
-                // Uses the Program Files folder of the running process. A 32-bit process on 64-bit
-                // Windows gets the x86 folder.
-                wrapperName = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) + @"\OpusDental\Common\" + wrapperName + ".dll";
+                // The wrappers are deployed beside the program.
+                wrapperName = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, wrapperName + ".dll");
             }
             return wrapperName;
             
