@@ -26,7 +26,9 @@ namespace OPUS.UI.General
 
 		// The names the designers of 008/018/032/046/055/056/067/068 pass to OPUSErrorProvider.SetFieldType. OPUSErrorProvider
 		// has rules for String and Number only and skips General; these names have no rule of their own, so each
-		// stands for General (not validated).
+		// stands for General (not validated). STRING and TEXT are not among them: Visual Basic reads names without case, so
+		// they would make String (first commit) and Text ambiguous there. The C# files that write them (032 frmCustomerBase,
+		// frmEmployeeChangeActive, 018 frmTVR2008.2.Designer; all left out) take String and Text.
 		AlfaNum_NoSpace = General, ALPHABETIC_NUMERIC_HYPHEN = General, Character = General, CheckBox = General, Code = General, Combo = General,
 		ComboBox = General, ComboBoxWithErrorProvider = General, Cpr = General, Currency = General, DetectUpperCase = General, Enum = General,
 		FieldNonUpdateable = General, FirstOrLastName = General, ForeignKey = General, Free = General, FreeText = General, Guid = General,
@@ -34,10 +36,12 @@ namespace OPUS.UI.General
 		LocalizedText = General, LookupField = General, Mandator = General, MandatoryText = General, Missing = General, None = General,
 		Normal = General, NotEmpty = General, Notempty = General, NotEvaluated = General, NumberField = General, Numeric = General,
 		NumericField = General, OneOne = General, Optional = General, Password = General, PropertyMessageBox = General, Regular = General,
-		Select = General, Selection = General, SIFraTraktamente = General, Standard = General, StandardType = General, STRING = General,
-		StringField = General, StringOrNullType = General, StringType = General, TEXT = General, Text = General, TextBox = General,
+		Select = General, Selection = General, SIFraTraktamente = General, Standard = General, StandardType = General,
+		StringField = General, StringOrNullType = General, StringType = General, Text = General, TextBox = General,
 		TextBoxBasic = General, TextField = General, TextOrNumericFieldName = General, TimeField = General, Undefined = General, UniversalInt16 = General,
-		USERDEFINED = General, Varchar = General
+		USERDEFINED = General, Varchar = General,
+		// The same for the names 039's designers pass.
+		TextBoxType = General, FieldNumeric = General, E_date = General, LöpNummer = General
 	}
 
 	/// <summary>
@@ -138,7 +142,11 @@ namespace OPUS.UI.General
 		GatheredInvoice,
 		RecallCard,
         TVR,
-        NameLabel
+        NameLabel,
+        // 039's print calls (and 006's) pass them; they stand nowhere and have no seeded profile; values new.
+        PrintPreview,
+        AllPages,
+        Kvittojournal
 	}
 
 	/// <summary>
