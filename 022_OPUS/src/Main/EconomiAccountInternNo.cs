@@ -54,6 +54,13 @@ namespace OPUS.Main
         OtherIncoming = 49,
         HygienistFee = 50,
         AssistantFee = 51,
-        PatientFee = 52
+        PatientFee = 52,
+        // 039's frmImport (LANVIVIO import of bank and post giro, currency, PRINO and savings rows) uses them; they stand
+        // nowhere; values new.
+        BG = 53,
+        PG = 54,
+        Valutakonto = 55,
+        PRINO = 56,
+        Bosparmedel = 57
     }
 }

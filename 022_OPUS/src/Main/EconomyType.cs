@@ -35,6 +35,12 @@ namespace OPUS.Main
         economySwedenTandOrtopedi = 27,
         economySwedenLANVIVIOFunk = 28,
         economySwedenOrtopedi = 29,
-        economySwedenLANVIVIO = 30
+        economySwedenLANVIVIO = 30,
+        // 039's frmAvstamning tests Opus_Assistant where its other copy (frmAvst_mning.frm) tests EconomyType 4: the same type.
+        Opus_Assistant = Chnegeit,
+        // 039's frmMain (and frmRegistrera's ekBeställning, the booking economy) use it; stands nowhere; value new.
+        Booking = 31,
+        // 039's frmRegistervård (the account types the owner may choose); stands nowhere; value new.
+        CompanyOwner = 32
     }
 }

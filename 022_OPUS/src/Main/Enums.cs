@@ -172,7 +172,10 @@ namespace OPUS.Main
         // Types that 070 compares the licence's application type with (OpusUpdate.7.3, OpusConvert.4); the first
         // commit gives them no value: theirs are new.
         UAD = 7,
-        Familiy = 8
+        Familiy = 8,
+        // 039's two frmAvstämning copies test Kassa and SMS in the same place (comment limit 27): one type; stands nowhere; value new.
+        Kassa = 9,
+        SMS = Kassa
     }
 
     [Serializable]
