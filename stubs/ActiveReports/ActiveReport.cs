@@ -71,6 +71,9 @@ namespace DataDynamics.ActiveReports
 
         public void Cancel() { _stop = true; }
 
+        /// <summary>Makes the report ready to run again: the pages of the last run are dropped.</summary>
+        public void Restart() { _stop = false; PageNumber = 0; _document.Pages.Clear(); }
+
         private bool _stop;
 
         protected virtual void OnReportStart() { ReportStart?.Invoke(this, EventArgs.Empty); }
