@@ -170,10 +170,7 @@ Partial Friend Class frmMain
 118:  frm.ShowDialog()
 	End Sub
 	
-  ''' <summary>
-  ''' Has no Handles clause, so it runs only when attached with AddHandler.
-  ''' </summary>
-  Public Sub cmdUppdatera_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+  Public Sub cmdUppdatera_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdUppdatera.Click
 122:  LaddaÖversikt()
 	End Sub
 	

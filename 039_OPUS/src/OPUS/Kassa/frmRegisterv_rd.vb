@@ -452,7 +452,7 @@ UpdateErr:
                     ' Item order: with CompanyOwner the list is Asset, Debt, Revenue, Expense;
                     ' otherwise it is Asset, Expense. InsertKonto and UpdateKonto match items by
                     ' text, while dgvKonto_CellClick selects them by index.
-                    If OpusGlobal.Instance.App.EconomyType = Main.EconomyType.CompanyOwner Then
+                    If OpusGlobal.Instance.App.EconomyType = OPUS.Main.EconomyType.CompanyOwner Then
                         .Items.Add(LoadResString("AccountType_Debt"))
                         .Items.Add(LoadResString("AccountType_Revenue"))
                     End If

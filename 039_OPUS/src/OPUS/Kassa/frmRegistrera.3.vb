@@ -262,7 +262,7 @@ Partial Friend Class frmRegistrera
         'Bug 3894 - Inbetalningskonton inkl Endaval
         SQLTemp = SQLTemp & "where Accounting_ID = '" & gsBusiness_ID & "' AND Active = 1 AND AccountType IN (1,2) AND ((AccountOwner & 2 > 0) OR (AccountOwner & 8 > 0)) "
 
-        If Opus.gApp.EconomyType = Opus.EconomyType.ekBeställning Then
+        If OPUS.Global.OpusGlobal.Instance.App.EconomyType = OPUS.Main.EconomyType.Booking Then
             'Bug 4027 - konto 1600 och 1620 ska kunna registreras med kassa
             SQLTemp = SQLTemp & " AND InternNo NOT IN (100,101,105,106,306,310,320,321) order by ExternNo"
         Else

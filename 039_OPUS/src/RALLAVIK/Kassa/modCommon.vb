@@ -149,5 +149,38 @@ Module modCommon
         rsInfo.Close()
     End Function
 
+    ' Written from the callers (frmMain, frmImport): these helpers stand nowhere in the part.
+
+    ''' <summary>
+    ''' Fills a DataTable with the rows of the recordset, the way frmRegistrera's own GetDataTable does.
+    ''' </summary>
+    Function GetDataTable(ByRef rs As ADODB.Recordset) As DataTable
+        Dim da As New OleDb.OleDbDataAdapter
+        Dim dt As New DataTable("Table1")
+
+        da.Fill(dt, rs)
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' An amount as SQL reads it: decimal comma to point, as frmImport's LANVIVIO import writes its amounts.
+    ''' </summary>
+    Function gamount(ByVal amount As String) As String
+        Return Replace(amount, ",", ".")
+    End Function
+
+    ''' <summary>
+    ''' The economy type of the program (OPUS.Main.EconomyType) as a number.
+    ''' </summary>
+    Function gGetEconomyType() As Integer
+        Return CInt(OPUS.Global.OpusGlobal.Instance.App.EconomyType)
+    End Function
+
+    ' Resource names that frmImport passes to LoadResString (ProjectResources holds them).
+    Public Const Import_Transfer_Cash As String = "Import_Transfer_Cash"
+    Public Const Import_Transfer_Card As String = "Import_Transfer_Card"
+    Public Const Import_Checkout As String = "Import_Checkout"
+    Public Const Import_Card As String = "Import_Card"
+
 End Module
 End Namespace

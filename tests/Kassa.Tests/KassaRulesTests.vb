@@ -1,0 +1,49 @@
+Imports System.Globalization
+Imports System.Reflection
+Imports System.Threading
+Imports OPUS.Kassa
+Imports Xunit
+
+''' <summary>
+''' Rules of the cash day-book (039) that need no database: amounts as the day-book reads and writes them, and the
+''' cash count of the reconciliation (frmAvstämning).
+''' </summary>
+Public Class KassaRulesTests
+
+    <Fact>
+    Public Sub Amounts_are_read_with_a_decimal_comma()
+        ' Only the first comma becomes the decimal point; Val stops at the second.
+        Assert.Equal(12.5, Evlevan.KrÖre("12,50"))
+        Assert.Equal(1.234, Evlevan.KrÖre("1,234,5"))
+        Assert.Equal(0.0, Evlevan.KrÖre(""))
+    End Sub
+
+    <Fact>
+    Public Sub Imported_amounts_are_written_with_a_decimal_point()
+        Assert.Equal("1234.50", gamount("1234,50"))
+        Assert.Equal("", Evlevan.fgsIsNull(DBNull.Value))
+        Assert.Equal("Kassa", Evlevan.fgsIsNull(" Kassa "))
+    End Sub
+
+    <Fact>
+    Public Sub Counted_cash_gives_the_difference_and_the_outgoing_balance()
+        Dim culture = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("sv-SE")
+        Try
+            Using frm As New frmAvstämning
+                frm.txtBehållning.Text = "1250"
+                frm.txtInbetCentralt.Text = "200"
+                ' The form reacts to entries once its values are loaded (frmAvstämning_Load reads them from the database).
+                GetType(frmAvstämning).GetField("Loaded", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, True)
+
+                frm.txtOpptaltKasse.Text = "1200"
+
+                Assert.Equal("-50,00", frm.txtDifferens.Text)
+                Assert.Equal("1000,00", frm.txtUtgåendeSaldo.Text)
+            End Using
+        Finally
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+End Class
