@@ -37,7 +37,9 @@ namespace OPUS.UI.General
 		Select = General, Selection = General, SIFraTraktamente = General, Standard = General, StandardType = General, STRING = General,
 		StringField = General, StringOrNullType = General, StringType = General, TEXT = General, Text = General, TextBox = General,
 		TextBoxBasic = General, TextField = General, TextOrNumericFieldName = General, TimeField = General, Undefined = General, UniversalInt16 = General,
-		USERDEFINED = General, Varchar = General
+		USERDEFINED = General, Varchar = General,
+		// The names 053's designers pass; likewise General.
+		CboString = General, GeneralTextFields = General, Region = General, ValidateFieldType = General
 	}
 
 	/// <summary>
