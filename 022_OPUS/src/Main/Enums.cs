@@ -131,7 +131,10 @@ namespace OPUS.Main
         UnitedKingdom = 0x0080,
         // Names that 068's frmDatabaseManager leaves out of its country list: no country and all countries.
         Undefined = None,
-        AllCountries = General
+        AllCountries = General,
+        // The country 053's DB tool sets for itself; the first commit gives it no value: a new bit that no OpusBuild
+        // member holds (GetBuild gives Default).
+        US = 0x400000
     }
 
     [Serializable]
