@@ -21,7 +21,10 @@ namespace OPUS.DataAccess
         {
             None,
             Database,
-            Log
+            Log,
+            // 053's scheduled ("smart") backup: a full or a log backup into the task's file of the week, as
+            // DBFunctions.GetBackupActionType decides. No backup header carries it (value 3 is no header type).
+            Smart
         }
 
         public class ServerItem
