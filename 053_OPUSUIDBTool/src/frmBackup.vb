@@ -315,7 +315,7 @@ Public Class frmBackup
                     If Me.optSmart.Checked Then
                         backupType = SmoFunctions.BackupType.Smart
                     ElseIf Me.optFullDatabase.Checked Then
-                        backupType = SmoFunctions.BackupType.FullDatabase
+                        backupType = SmoFunctions.BackupType.Database
                     ElseIf Me.optLog.Checked Then
                         backupType = SmoFunctions.BackupType.Log
                     End If
@@ -436,7 +436,7 @@ Public Class frmBackup
     ''' listed or not, is traced and shown in an error box.
     ''' </summary>
     Private Sub Backup_Information(ByVal sender As Object, ByVal e As ServerMessageEventArgs)
-        Dim sqlError As SqlError = e.Error
+        Dim sqlError As Microsoft.Data.SqlClient.SqlError = e.Error
         Dim message As String = String.Format("Information: {0} ({1})", sqlError.Message, sqlError.Number)
 
         Select Case sqlError.Number

@@ -306,8 +306,8 @@ Public Class frmLogin
             If result = Connection.ConnectionResult.Succeeded Then
                 ' The connection to master only tests the login; it is closed before the
                 ' dialog returns OK.
-                If g_connection.b.State = ConnectionState.Open Then
-                    g_connection.b.Close()
+                If g_connection.MainSQLConnection.State = ConnectionState.Open Then
+                    g_connection.MainSQLConnection.Close()
                 End If
 
                 Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -352,8 +352,8 @@ Public Class frmLogin
             ' This runs on success and on every failure path, so the test connection is never
             ' left open. Focus then goes to the first empty field, in the same order as
             ' SetControls.
-            If g_connection.b.State <> ConnectionState.Closed Then
-                g_connection.b.Close()
+            If g_connection.MainSQLConnection.State <> ConnectionState.Closed Then
+                g_connection.MainSQLConnection.Close()
             End If
             If cboServers.Text.Trim = "" Then
                 cboServers.Select()

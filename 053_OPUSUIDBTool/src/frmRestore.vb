@@ -208,7 +208,7 @@ Partial Public Class frmRestore
             ' iterate the whole backup set list
             For Each backupSet As SmoFunctions.BackupSet In Me._backupSetList
                 ' check if backup set is a Database backup type and add it to the dataBackupSet
-                If backupSet.BackupType = SmoFunctions.BackupType.FullDatabaseDBBackup Then
+                If backupSet.BackupType = SmoFunctions.BackupType.Database Then
                     dataBackupSets.Add(backupSet)
                 End If
             Next
@@ -822,7 +822,7 @@ Partial Public Class frmRestore
     End Sub
 
     Private Sub Restore_Information(ByVal sender As Object, ByVal e As Common.ServerMessageEventArgs)
-        Dim sqlError As Data.SqlClient.SqlError = e.Error
+        Dim sqlError As Microsoft.Data.SqlClient.SqlError = e.Error
         Dim log As String = String.Format("Information: {0} ({1})", sqlError.Message, sqlError.Number)
 
         ' Messages 944, 951 and 4035 are ignored. Every other number is traced and shown as an
