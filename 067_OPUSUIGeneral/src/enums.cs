@@ -41,7 +41,9 @@ namespace OPUS.UI.General
 		TextBoxBasic = General, TextField = General, TextOrNumericFieldName = General, TimeField = General, Undefined = General, UniversalInt16 = General,
 		USERDEFINED = General, Varchar = General,
 		// The same for the names 039's designers pass.
-		TextBoxType = General, FieldNumeric = General, E_date = General, LöpNummer = General
+		TextBoxType = General, FieldNumeric = General, E_date = General, LöpNummer = General,
+		// The names 053's designers pass; likewise General.
+		CboString = General, GeneralTextFields = General, Region = General, ValidateFieldType = General
 	}
 
 	/// <summary>
