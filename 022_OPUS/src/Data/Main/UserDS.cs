@@ -12,6 +12,8 @@ namespace OPUS.Data.Main
             DataSetName = "UserDS";
             Tables.Add(new UserDataTable());
             Tables.Add(new ExternalUserDataTable());
+            // The users' group memberships (032 frmLogin.RemoveExpiredUsers reads them with the users).
+            Tables.Add(new UserGroupDS.lnkUserUserGroupDataTable());
         }
 
         public UserDataTable User
@@ -22,6 +24,11 @@ namespace OPUS.Data.Main
         public ExternalUserDataTable ExternalUser
         {
             get { return (ExternalUserDataTable)Tables["ExternalUser"]; }
+        }
+
+        public UserGroupDS.lnkUserUserGroupDataTable lnkUserUserGroup
+        {
+            get { return (UserGroupDS.lnkUserUserGroupDataTable)Tables["lnkUserUserGroup"]; }
         }
 
         [Serializable]
@@ -261,6 +268,9 @@ namespace OPUS.Data.Main
                 TableName = "ExternalUser";
                 Columns.Add("ExternalUserID", typeof(int));
                 Columns.Add("Password", typeof(string));
+                // Read by 032 frmLogin.LoginUser: the smart-card data of a PKI user and the password's expiry date.
+                Columns.Add("PKIData", typeof(string));
+                Columns.Add("PasswordExpires", typeof(DateTime));
             }
 
             public ExternalUserRow this[int index]
@@ -320,6 +330,17 @@ namespace OPUS.Data.Main
             {
                 get { return (string)this["Password"]; }
                 set { this["Password"] = value; }
+            }
+
+            public string PKIData
+            {
+                get { return (string)this["PKIData"]; }
+                set { this["PKIData"] = value; }
+            }
+
+            public bool IsPKIDataNull()
+            {
+                return IsNull("PKIData");
             }
         }
     }
