@@ -13,37 +13,11 @@ using System.Configuration;
 
 namespace OPUS.UI.Main
 {
+    using DBManager = OPUS.DataAccess.DBManager;
     public partial class frmLogin : OPUS.UI.General.frmBase
     {
         #region Private Procedures
 
-        private void EditUsers()
-        {
-            try
-            {
-                OpusGlobal opusGlobal = OpusGlobal.Instance();
-                SetOpusGlobal(false);
-                SetServerSettingsFooter();
-
-                if (opusGlobal.LoginInfo != null)
-                {
-                    frmUser usr = new frmUser(true);
-                    usr.ShowDialog((IWin32Window)this);
-                    this.Refresh();
-                    if (opusGlobal.App.UsesActiveDirectory)
-                    {
-                        _domainsOk = ReadDomains(false);
-                    }
-                    Expand(_expanded);
-                }
-            }
-            catch (System.Exception ex)
-            {
-                Trace.WriteLine("Exception: " + ex.Message);
-                this.HandleError(ex);
-            }
-
-        }
 
         /// <summary>
         /// SelectDatabases.
@@ -922,48 +896,6 @@ namespace OPUS.UI.Main
             }
         }
 
-        void DbEventsViewer()
-        {
-            DbEventsViewer(true);
-        }
-
-        void DbEventsViewer(bool loginSqlDirect)
-        {
-            try
-            {
-                OpusGlobal opusGlobal = OpusGlobal.Instance();
-                SetOpusGlobal(false);
-                SetServerSettingsFooter();
-
-                LoginInfo opusLoginInfo = opusGlobal.LoginInfo;
-
-                DialogResult result = DialogResult.None;
-
-                if (loginSqlDirect)
-                {
-                    // This overload of frmLoginSqlDirect takes only the login info, unlike the one
-                    // used in SelectDatabases and ResetOpusDatabaseUser.
-                    frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(opusLoginInfo);
-                    result = frmLoginSqlDirect.ShowDialog();
-                    frmLoginSqlDirect.Dispose();
-                    this.Refresh();
-                }
-
-                // With loginSqlDirect false, the viewer opens without any direct login.
-                if (result == DialogResult.OK || !loginSqlDirect)
-                {
-                    frmDbEventsViewer frmDbEventsViewer = new frmDbEventsViewer();
-                    frmDbEventsViewer.ShowDialog();
-                    frmDbEventsViewer.Dispose();
-                    this.Refresh();
-                }
-            }
-            catch (System.Exception ex)
-            {
-                Trace.WriteLine("Exception: " + ex.Message);
-                this.HandleError(ex);
-            }
-        }
 
         /// <summary>
         /// Test database connection.

@@ -70,9 +70,9 @@ namespace OPUS.UI.Main
                     // strong-password check on, key 7 turns expiry on, and key 6 is the number of
                     // months a password stays valid. The casts throw if the stored values are not
                     // of these types.
-                    bool checkStrongPassword = (bool)this._opusSetting.GetSetting(9000, 5, OPUS.Main.SettingType.System);
-                    bool checkPasswordExpires = (bool)this._opusSetting.GetSetting(9000, 7, OPUS.Main.SettingType.System);
-                    int num2 = (int) this._opusSetting.GetSetting(9000, 6, OPUS.Main.SettingType.System);
+                    bool checkStrongPassword = (bool)this._opusSetting.GetSetting(9000, 5, OPUS.Main.SettingType.Application);
+                    bool checkPasswordExpires = (bool)this._opusSetting.GetSetting(9000, 7, OPUS.Main.SettingType.Application);
+                    int num2 = (int) this._opusSetting.GetSetting(9000, 6, OPUS.Main.SettingType.Application);
                     // From here, success stays true unless a PKI rule or a password dialog turns
                     // it false.
                     success = true;
@@ -149,7 +149,7 @@ namespace OPUS.UI.Main
                     }
                     // The non-short-circuit & evaluates both operands, which has no side effect
                     // here because both are plain reads.
-                    if ((opusGlobal.App.MembershipProviderType == OpusMembershipProviderType.OpusWebProvider) & checkPasswordExpires)
+                    if ((opusGlobal.App.MembershipProviderType == OpusMembershipProviderType.OpusProvider) & checkPasswordExpires)
                     {
                         DateTime expiryDate = DateTime.MaxValue;
                         // A missing expiry date is treated as a first login under the expiry rule.
@@ -196,7 +196,7 @@ namespace OPUS.UI.Main
         /// </summary>
         private DateTime UpdateExipiryDate(UserDS userDS, UserDS.ExternalUserRow externalUserRow, DateTime expiryDate)
         {
-            expiryDate = DateTime.Now.AddMonths((int)this._opusSetting.GetSetting(9000, 6, OPUS.Main.SettingType.System));
+            expiryDate = DateTime.Now.AddMonths((int)this._opusSetting.GetSetting(9000, 6, OPUS.Main.SettingType.Application));
             externalUserRow.Table.Rows[0]["PasswordExpires"] = expiryDate;
             if (userDS.HasChanges())
             {
@@ -450,7 +450,7 @@ namespace OPUS.UI.Main
         /// </summary>
         private OPUS.Main.DBStatus HandleDatabase(bool callLoginSqlDirect)
         {
-            OPUS.Main.DBStatus dbStatus = OPUS.Main.DBStatus.e_NotActive;
+            OPUS.Main.DBStatus dbStatus = OPUS.Main.DBStatus.Unknown;
             OpusGlobal opusGlobal = OpusGlobal.Instance();
             try
             {
@@ -477,14 +477,14 @@ namespace OPUS.UI.Main
                     {
                         // These early returns skip the pooling restore further down, so pooling
                         // stays off on these paths.
-                        return OPUS.Main.DBStatus.e_VersionMismatchError;
+                        return OPUS.Main.DBStatus.NotSupportedSQLServerVersion;
                     }
                     // Product major version 7 and later also need SQL Server major 10 or higher.
                     if (IsLaterThanOpus7())
                     {
                         if (!IsLaterThanSqlServer2008(sqlServerVersion))
                         {
-                            return OPUS.Main.DBStatus.e_VersionMismatchErrorSQLVersion;
+                            return OPUS.Main.DBStatus.NotSupportedSQLServerVersion;
                         }
                     }
 
@@ -497,7 +497,7 @@ namespace OPUS.UI.Main
                     OPUS.Main.OpusBuild build2 = opusGlobal.App.DBBuild;
                     // An undefined database build is allowed through. Any other mismatch lets the
                     // user go on as if the status were Ok, with no upgrade, or abort.
-                    if ((build2 != OPUS.Main.OpusBuild.e_Undef) && (build2 != appBuild))
+                    if ((build2 != OPUS.Main.OpusBuild.None) && (build2 != appBuild))
                     {
                         string resDatabaseMismatch = this._resDatabaseMismatch;
                         resDatabaseMismatch = string.Format(resDatabaseMismatch, this.cboDatabase.Text.Trim(), appBuild, build2);
@@ -505,11 +505,11 @@ namespace OPUS.UI.Main
                         this.Refresh();
                         if (result == DialogResult.Yes)
                         {
-                            dbStatus = OPUS.Main.DBStatus.e_Ok;
+                            dbStatus = OPUS.Main.DBStatus.OK;
                         }
                         else
                         {
-                            dbStatus = OPUS.Main.DBStatus.e_CheckAbort;
+                            dbStatus = OPUS.Main.DBStatus.NoConversionOrUpdate;
                         }
                         return dbStatus;
                     }
@@ -519,7 +519,7 @@ namespace OPUS.UI.Main
                     {
                         Trace.WriteLine("Warning: Skipping DB upgrade!");
                         this._skipDBUpgrade = false;
-                        return OPUS.Main.DBStatus.e_Ok;
+                        return OPUS.Main.DBStatus.OK;
                     }
 
                     DBManager manager = new DBManager(loginInfo);
@@ -532,7 +532,7 @@ namespace OPUS.UI.Main
                     if (loginInfo.DBCulture == "")
                     {
                         string chosenCultureName = "";
-                        if (opusGlobal.App.Build == OPUS.Main.OpusBuild.e_NO31)
+                        if (opusGlobal.App.Build == OPUS.Main.OpusBuild.Norway)
                         {
                             new frmChooseDbLanguage().ShowDialog(this, ref chosenCultureName);
                         }
@@ -553,16 +553,16 @@ namespace OPUS.UI.Main
                     {
                         switch (dbStatus)
                         {
-                            case OPUS.Main.DBStatus.e_Ok:
+                            case OPUS.Main.DBStatus.OK:
                                 dbReady = true;
                                 break;
 
-                            case OPUS.Main.DBStatus.e_MasterDatabaseDetectedError:
-                            case OPUS.Main.DBStatus.e_InvalidDatabaseDetectedError:
-                            case OPUS.Main.DBStatus.e_NoAccess:
-                            case OPUS.Main.DBStatus.e_NotActive:
-                            case OPUS.Main.DBStatus.e_DBVersionNewer:
-                            case OPUS.Main.DBStatus.e_ConnectError:
+                            case OPUS.Main.DBStatus.CannotOpenDatabase:
+                            case OPUS.Main.DBStatus.NotOpus:
+                            case OPUS.Main.DBStatus.AccessDenied:
+                            case OPUS.Main.DBStatus.Unknown:
+                            case OPUS.Main.DBStatus.VersionTooHigh:
+                            case OPUS.Main.DBStatus.DBNotFound:
                                 {
                                     string str = this.GetDbStatusMessage(dbStatus, this.cboDatabase.Text.Trim());
                                     UserMessage.ShowError(this, str);
@@ -571,7 +571,7 @@ namespace OPUS.UI.Main
                                 }
                                 break;
 
-                            case OPUS.Main.DBStatus.e_NeedUpdate:
+                            case OPUS.Main.DBStatus.NeedUpdate:
                                 {
                                     string str2 = string.Format(this._resDBStatus_NeedUpdate, this.cboDatabase.Text.Trim());
                                     DialogResult result2 = UserMessage.ShowQuestion(this, str2);
@@ -590,7 +590,7 @@ namespace OPUS.UI.Main
                                 }
                                 break;
 
-                            case OPUS.Main.DBStatus.e_NeedConversion:
+                            case OPUS.Main.DBStatus.NeedConversion:
                                 {
                                     string str3 = string.Format(this._resDBStatus_NeedConversion, this.cboDatabase.Text.Trim());
                                     DialogResult result = UserMessage.ShowWarningQuestion(this, str3);
@@ -614,12 +614,12 @@ namespace OPUS.UI.Main
                                             OPUS.Main.BackupStatus status2 = opusGlobal.MainWebService.CheckBackup(1);
                                             switch (status2)
                                             {
-                                                case OPUS.Main.BackupStatus.e_Ok:
+                                                case OPUS.Main.BackupStatus.None:
                                                     {
                                                         backupOk = true;
                                                         continue;
                                                     }
-                                                case OPUS.Main.BackupStatus.e_NoBackup:
+                                                case OPUS.Main.BackupStatus.MissingBackup:
                                                     {
                                                         string resBackupStatus_NoBackup = string.Format(this._resBackupStatus_NoBackup, opusGlobal.LoginInfo.DatabaseName);
                                                         resBackupStatus_NoBackup = resBackupStatus_NoBackup + "\n\n" + this._resBackupStatus_NoValidBackup;
@@ -639,7 +639,7 @@ namespace OPUS.UI.Main
                                                         }
                                                         continue;
                                                     }
-                                                case OPUS.Main.BackupStatus.e_OldBackupFound:
+                                                case OPUS.Main.BackupStatus.OutdatedBackup:
                                                     {
                                                         DateTime lastBackupDate = opusGlobal.MainWebService.GetLastBackupDate();
                                                         string text2 = string.Format("{0} {1}", lastBackupDate.ToShortDateString(), lastBackupDate.ToShortTimeString());
@@ -682,7 +682,7 @@ namespace OPUS.UI.Main
                             // A conversion of this kind can go ahead only after the backup error
                             // dialog allows it and the user agrees to convert without the data. It
                             // then goes round the loop again as a normal update.
-                            case OPUS.Main.DBStatus.e_KassaUpgradeError:
+                            case OPUS.Main.DBStatus.UnknownProductKassa:
                                 {
                                     frmBackupError error = new frmBackupError(5);
                                     error.ShowDialog();
@@ -699,7 +699,7 @@ namespace OPUS.UI.Main
                                         break;
                                     }
                                     dbReady = false;
-                                    dbStatus = OPUS.Main.DBStatus.e_NeedUpdate;
+                                    dbStatus = OPUS.Main.DBStatus.NeedUpdate;
                                 }
                                 break;
 
@@ -840,20 +840,20 @@ namespace OPUS.UI.Main
                     }
                     else
                     {
-                        dbStatus = OPUS.Main.DBStatus.e_MasterDatabaseDetectedError;
+                        dbStatus = OPUS.Main.DBStatus.CannotOpenDatabase;
                     }
 
-                    if (dbStatus == OPUS.Main.DBStatus.e_Ok)
+                    if (dbStatus == OPUS.Main.DBStatus.OK)
                     {
                         dbReady = true;
                     }
                     else
                     {
-                        if (dbStatus == OPUS.Main.DBStatus.e_NeedConversion)
+                        if (dbStatus == OPUS.Main.DBStatus.NeedConversion)
                         {
                             UserMessage.ShowError(this, this._resDatabaseConversionFailed);
                         }
-                        else if (dbStatus == OPUS.Main.DBStatus.e_NeedUpdate)
+                        else if (dbStatus == OPUS.Main.DBStatus.NeedUpdate)
                         {
                             UserMessage.ShowError(this, this._resDatabaseUpgradeFailed);
                         }
@@ -862,7 +862,7 @@ namespace OPUS.UI.Main
                         // After a failed update the status is checked again. Only Ok or NeedUpdate
                         // keep the loop going, which lets the user retry the upgrade.
                         dbStatus = this.CheckDatabase(false);
-                        if ((dbStatus != OPUS.Main.DBStatus.e_Ok) && (dbStatus != OPUS.Main.DBStatus.e_NeedUpdate))
+                        if ((dbStatus != OPUS.Main.DBStatus.OK) && (dbStatus != OPUS.Main.DBStatus.NeedUpdate))
                         {
                             dbReady = true;
                         }
@@ -895,11 +895,11 @@ namespace OPUS.UI.Main
                     Cursor.Current = current;
                 }
             }
-            if (dbStatus == OPUS.Main.DBStatus.e_NeedConversion)
+            if (dbStatus == OPUS.Main.DBStatus.NeedConversion)
             {
                 UserMessage.ShowError(this, this._resDatabaseConversionFailed);
             }
-            else if (dbStatus == OPUS.Main.DBStatus.e_NeedUpdate)
+            else if (dbStatus == OPUS.Main.DBStatus.NeedUpdate)
             {
                 UserMessage.ShowError(this, this._resDatabaseUpgradeFailed);
             }
