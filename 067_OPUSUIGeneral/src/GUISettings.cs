@@ -11,13 +11,18 @@ namespace OPUS.UI.General
 	{
 		private const int GeneralGUISettingGroup = 10000;
 		private GroupSetting _groupSetting;
+		private bool _groupRead;
 
 		private GroupSetting Group
 		{
 			get
 			{
-				if (_groupSetting == null)
+				// Read once, also when it fails (the login form paints before there is a database to read from).
+				if (_groupSetting == null && !_groupRead)
+				{
+					_groupRead = true;
 					_groupSetting = new OPUS.Global.OpusSetting(false).GetSettingGroup(GeneralGUISettingGroup);
+				}
 				return _groupSetting;
 			}
 		}
@@ -27,7 +32,7 @@ namespace OPUS.UI.General
 		/// </summary>
 		public bool UseGradient
 		{
-			get { return Group[GeneralGUISettings.GradientBackgrounds].ValueToBool(); }
+			get { return Group != null && Group[GeneralGUISettings.GradientBackgrounds].ValueToBool(); }
 		}
 	}
 }
