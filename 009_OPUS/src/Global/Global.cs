@@ -30,7 +30,10 @@ namespace OPUS.Global
     public enum SearchType
     {
         Standard = 0,
-        Henvisning = 1
+        Henvisning = 1,
+        // 008's ctrlCommunicationEditor opens the customer search for another recipient with this type; the first
+        // commit gives it no value: new.
+        AccessFromMainWindow = 2
     }
 
     public enum enumCustomerChangedType

@@ -690,6 +690,9 @@ namespace OPUS.Main
         StudentJournal_Patients_Edit = 670,
         StudentJournal_Patients_Create = 671,
         StudentJournal_Patients_Delete = 672,
-        StudentJournal_Research = 673
+        StudentJournal_Research = 673,
+        // 008's OpusAddress ties its address buttons to this entity; neither the first commit's seed nor 070's upgrade
+        // steps register it: new.
+        ctMasterScreenBatch = 674
     }
 }

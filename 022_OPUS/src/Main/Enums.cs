@@ -109,7 +109,12 @@ namespace OPUS.Main
         // Names that 068's frmDatabaseManager uses: BuildInternational is the Internal flag; BuildJapanNoChoice
         // (a Japan build that asks for the database language) has no value in the first commit: new bit, no country maps to it.
         BuildInternational = Internal,
-        BuildJapanNoChoice = 0x200000
+        BuildJapanNoChoice = 0x200000,
+        // Editions that 008's RecordGraphicsPanel tells apart (fixed caries captions, the clinic's day note and planned
+        // item, a hidden caries entry); the first commit gives them no value: new bits, outside General.
+        TAND07 = 0x400000,
+        OpusClinic = 0x800000,
+        Drabevik = 0x1000000
     }
 
     /// <summary>
@@ -305,7 +310,10 @@ namespace OPUS.Main
         // (NotSet); Permission_to_access and Admin are rights of their own, unused bits, new.
         None = NotSet,
         Permission_to_access = 4096,
-        Admin = 8192
+        Admin = 8192,
+        // 008's RecordGraphicsPanel asks Execute of an execute-type entity: the Yes right under another name (070's
+        // OpusDBPredef gives ExecutePerm entities the default mask 0x20, Yes; their permission types are the *_Yes ones).
+        Execute = Yes
     }
 
     [Serializable]

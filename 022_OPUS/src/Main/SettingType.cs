@@ -34,6 +34,19 @@ namespace OPUS.Main
         OPUS7rpt1401TextDays = 446,
         // 067's OPUSPrinterSettings: a partner computer's print settings for non-local printers (a negative owner).
         // The first commit gives it no value: new, the next unused number.
-        PartnerNonLocalPrinters = 26
+        PartnerNonLocalPrinters = 26,
+        // 067's LoadComboBox reads its quick-plan list defaults at these scopes: the employee's, the office's, and the
+        // employee's at the active business (the two-owner read), i.e. Employee/Office/EmployeeBusiness under other names.
+        EmployeeQuickPlanTreatmentList = Employee,
+        OfficeQuickPlanTreatmentList = Office,
+        BusinessQuickPlanTreatmentList = EmployeeBusiness,
+        EmployeeQuickPlanBookingModelList = Employee,
+        OfficeQuickPlanBookingModelList = Office,
+        BusinessQuickPlanBookingModelList = EmployeeBusiness,
+        EmployeeQuickPlanPreblockModelList = Employee,
+        OfficeQuickPlanPreblockModelList = Office,
+        BusinessQuickPlanPreblockModelList = EmployeeBusiness,
+        // LoadComboBox's plain quick-plan list: read at the setting's own scope, never sent; new, the next unused number.
+        QuickPlanTreatmentList = 27
     }
 }

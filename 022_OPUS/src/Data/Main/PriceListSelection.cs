@@ -4,6 +4,8 @@ namespace OPUS.Data.Main
     public enum PriceListSelection
     {
         Business = 1,
-        Enterprise = 2
+        Enterprise = 2,
+        // 067's LoadComboBox: the Business selection under another name (the active lists of the employee's businesses)
+        Active_For_Business = Business
     }
 }

@@ -6,6 +6,13 @@ namespace OPUS.Data.Main
         All = 1,
         Enterprise = 2,
         Business = 3,
-        Employee = 4
+        Employee = 4,
+        // 067's LoadComboBox (quick-plan lists): Active_for_employee/_business are this fetcher's Employee/Business
+        // selections under another name (same actors passed, same owners matched); Active and Active_for_office have no
+        // branch here (no SQL or seed gives them): new numbers, the office selection gets the unowned lists only.
+        Active_for_employee = Employee,
+        Active_for_business = Business,
+        Active = 5,
+        Active_for_office = 6
     }
 }

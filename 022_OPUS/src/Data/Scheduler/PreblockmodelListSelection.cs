@@ -5,6 +5,13 @@ namespace OPUS.Data.Scheduler
     {
         Employee = 1,
         Business = 2,
-        Enterprise = 3
+        Enterprise = 3,
+        // 067's LoadComboBox (quick-plan lists): Active_for_employee/_business are this fetcher's Employee/Business
+        // selections under another name (same actors passed, same owners matched); Active and Active_for_office have no
+        // branch here (no SQL or seed gives them): new numbers, the office selection gets the unowned lists only.
+        Active_for_employee = Employee,
+        Active_for_business = Business,
+        Active = 4,
+        Active_for_office = 5
     }
 }
