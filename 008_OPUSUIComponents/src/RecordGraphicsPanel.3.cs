@@ -4,7 +4,6 @@ using System;
 using System.Diagnostics;
 using System.Drawing;
 using System.Windows.Forms;
-using dsCommonTableAdapters = OPUS.Common.dsCommonTableAdapters;
 using OPUS.General;
 using OPUS.UI.General;
 using Infragistics.Win.UltraWinExplorerBar;
