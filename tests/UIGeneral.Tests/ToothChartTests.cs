@@ -1,5 +1,8 @@
+using System.Collections.Generic;
 using System.Drawing;
 using System.Drawing.Drawing2D;
+using System.Reflection;
+using Infragistics.Win.UltraWinExplorerBar;
 using OPUS.BusinessLogic.Enums;
 using OPUS.UI.Components;
 using Xunit;
@@ -39,6 +42,36 @@ namespace UIGeneral.Tests
                 AssertNear(Color.FromArgb(210, 182, 229), bmp.GetPixel(65, 25));  // (160, 100, 200) at alpha 120
                 AssertNear(Color.Red, bmp.GetPixel(17, 18));                      // the caries square at point + (3, 4)
                 AssertNear(Color.White, bmp.GetPixel(45, 25));                    // between the surfaces
+            }
+        }
+
+        // A crown (26300) chosen in the planned bar is a whole-tooth treatment: with crown surfaces marked on teeth 16
+        // (two) and 17, the panel accepts the marks, tells the host to clear them, sends one click per tooth, then the
+        // treatment { code, fordid, type 3 = planned }.
+        [Fact]
+        public void CrownChosenWithCrownSurfacesMarked_BecomesOneMarkPerTooth()
+        {
+            using (var panel = new RecordGraphicsPanel())
+            {
+                SurfaceCollection2 marked = panel.RecordGraphics.RecordGraphicsUI.MarkedCollection;
+                marked.Add(new StartCrownSurface(16) { SurfaceType = SurfaceTypes.Occlusal });
+                marked.Add(new StartCrownSurface(16) { SurfaceType = SurfaceTypes.Buccal });
+                marked.Add(new StartCrownSurface(17) { SurfaceType = SurfaceTypes.Lingual });
+                var events = new List<string>();
+                int[] treatment = null;
+                panel.AllSurfacesCleared += () => events.Add("cleared");
+                panel.SurfaceClicked += (s, e) => events.Add(e.toothNumber + ":" + e.surfaceIndex + ":" + e.surfaceMarked);
+                panel.TreatmentSelected += (s, args) => treatment = args;
+
+                var bar = (UltraExplorerBar)typeof(RecordGraphicsPanel).GetField("plannedExplorerBar", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(panel);
+                UltraExplorerBarItem crown = bar.Groups["Planned2"].Items["26300"];
+                bar.ActiveItem = crown;
+                typeof(RecordGraphicsPanel).GetMethod("leftExplorerBar_ItemClick", BindingFlags.NonPublic | BindingFlags.Instance, null,
+                    new[] { typeof(object), typeof(ItemEventArgs) }, null).Invoke(panel, new object[] { bar, new ItemEventArgs(crown) });
+
+                Assert.Equal(new[] { "cleared", "16:8:True", "17:8:True" }, events);
+                Assert.Equal(26300, treatment[0]);
+                Assert.Equal(3, treatment[2]);
             }
         }
 
