@@ -305,13 +305,17 @@ namespace OPUS.Main
         // Written from callers (009 handlers, 055, 007): WRITE asks for both create and modify;
         // View_Protected and Levittivarning are rights of their own, each an unused bit.
         WRITE = Create | Modify,
+        // Read as Write by 006 (frmPatientCategory), 018 and 055: the same right as WRITE.
+        Write = WRITE,
         View_Protected = 1024,
         Levittivarning = 2048,
         // Written from 067 (PermissionProvider, WizardForm, ButtonPanel, frmPrintSettings): None is no permission set
         // (NotSet); Permission_to_access and Admin are rights of their own, unused bits, new.
         None = NotSet,
         Permission_to_access = 4096,
-        Admin = 8192
+        Admin = 8192,
+        // Read by 006 frmCustomer: activating/deactivating a home customer, a right of its own; unused bit, new.
+        Active = 16384
     }
 
     [Serializable]

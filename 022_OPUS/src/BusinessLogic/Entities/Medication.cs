@@ -15,6 +15,8 @@ namespace OPUS.BusinessLogic.Entities
         public string Strenght { get; set; }
         public string PharmaceuticalsUnstructured { get; set; }
         public string UsageArea { get; set; }
+        // Set by 006 ctrlPharmaceutical/ctrlRemittance beside the other fields (empty there).
+        public string Requirement { get; set; }
         public DateTime? DiscontinuationDate { get; set; }
     }
 }
