@@ -148,7 +148,8 @@ namespace OPUS.UI.General
         // 039's print calls (and 006's) pass them; they stand nowhere and have no seeded profile; values new.
         PrintPreview,
         AllPages,
-        Kvittojournal
+        Kvittojournal,
+        Direct
 	}
 
 	/// <summary>
