@@ -62,36 +62,36 @@ namespace Rallavik.UI.Wpf.UserControls
         /// </summary>
         private void Translate()
         {
-            lblReciever.Content = Resources.ctrlPatientInfo_lblReciever;
-            lblPatientInformation.Content = Resources.ctrlPatientInfo_lblPatientInformation;
-            lblSender.Content = Resources.ctrlPatientInfo_lblSender;
-            lblOrganisation_Name_Name.Content = Resources.ctrlPatientInfo_lblOrganisation_Name_Name;
-            lblOrganisation_Number_Number.Content = Resources.ctrlPatientInfo_lblOrganisation_Number_Number;
-            lblDepartmentName_Name.Content = Resources.ctrlPatientInfo_lblDepartmentName_Name;
-            lblDepartmentOrgNumber_Number.Content = Resources.ctrlPatientInfo_lblDepartmentOrgNumber_Number;
-            lbl_PatientName_Name.Content = Resources.ctrlPatientInfo_lbl_PatientName_Name;
-            lblPatient_BirthNumber_BirthNumber.Content = Resources.ctrlPatientInfo_lblPatient_BirthNumber_BirthNumber;
-            lblPatient_StreetAddress_StreetAddress.Content = Resources.ctrlPatientInfo_lblPatient_StreetAddress_StreetAddress;
-            lblPatientPatient_Zip_ZIp.Content = Resources.ctrlPatientInfo_lblPatientPatient_Zip_ZIp;
+            lblReciever.Content = Properties.Resources.ctrlPatientInfo_lblReciever;
+            lblPatientInformation.Content = Properties.Resources.ctrlPatientInfo_lblPatientInformation;
+            lblSender.Content = Properties.Resources.ctrlPatientInfo_lblSender;
+            lblOrganisation_Name_Name.Content = Properties.Resources.ctrlPatientInfo_lblOrganisation_Name_Name;
+            lblOrganisation_Number_Number.Content = Properties.Resources.ctrlPatientInfo_lblOrganisation_Number_Number;
+            lblDepartmentName_Name.Content = Properties.Resources.ctrlPatientInfo_lblDepartmentName_Name;
+            lblDepartmentOrgNumber_Number.Content = Properties.Resources.ctrlPatientInfo_lblDepartmentOrgNumber_Number;
+            lbl_PatientName_Name.Content = Properties.Resources.ctrlPatientInfo_lbl_PatientName_Name;
+            lblPatient_BirthNumber_BirthNumber.Content = Properties.Resources.ctrlPatientInfo_lblPatient_BirthNumber_BirthNumber;
+            lblPatient_StreetAddress_StreetAddress.Content = Properties.Resources.ctrlPatientInfo_lblPatient_StreetAddress_StreetAddress;
+            lblPatientPatient_Zip_ZIp.Content = Properties.Resources.ctrlPatientInfo_lblPatientPatient_Zip_ZIp;
             // Both phone captions share one resource string and differ only by the " 1" / " 2"
             // suffix.
-            lblPatientPatient_Phone_Phone.Content = Resources.ctrlPatientInfo_lblPatientPatient_Phone_Phone + " 1";
-            lblPatientPatient_Phone_Mobile.Content = Resources.ctrlPatientInfo_lblPatientPatient_Phone_Phone + " 2";
-            lblPatient_City_City.Content = Resources.ctrlPatientInfo_lblPatient_City_City;
+            lblPatientPatient_Phone_Phone.Content = Properties.Resources.ctrlPatientInfo_lblPatientPatient_Phone_Phone + " 1";
+            lblPatientPatient_Phone_Mobile.Content = Properties.Resources.ctrlPatientInfo_lblPatientPatient_Phone_Phone + " 2";
+            lblPatient_City_City.Content = Properties.Resources.ctrlPatientInfo_lblPatient_City_City;
 
-            lbl_Reciever_OrgName_Name.Content = Resources.ctrlPatientInfo_lbl_Reciever_OrgName_Name;
-            lbl_Reciever_OrgNo_No.Content = Resources.ctrlPatientInfo_lbl_Reciever_OrgNo_No;
-            lbl_Reciever_DepName_Name.Content = Resources.ctrlPatientInfo_llbl_Reciever_DepName_Name;
-            lbl_Reciever_OrgNo_No1.Content = Resources.ctrlPatientInfo_lbl_Reciever_OrgNo_No1;
-            lbl_Reciever_PersonId_Id.Content = Resources.ctrlPatientInfo_lbl_Reciever_PersonId_Id;
-            lblReferringTreater_HerID_HerID.Content = Resources.ctrlPatientInfo_lblReferringTreater_HerID_HerID;
+            lbl_Reciever_OrgName_Name.Content = Properties.Resources.ctrlPatientInfo_lbl_Reciever_OrgName_Name;
+            lbl_Reciever_OrgNo_No.Content = Properties.Resources.ctrlPatientInfo_lbl_Reciever_OrgNo_No;
+            lbl_Reciever_DepName_Name.Content = Properties.Resources.ctrlPatientInfo_llbl_Reciever_DepName_Name;
+            lbl_Reciever_OrgNo_No1.Content = Properties.Resources.ctrlPatientInfo_lbl_Reciever_OrgNo_No1;
+            lbl_Reciever_PersonId_Id.Content = Properties.Resources.ctrlPatientInfo_lbl_Reciever_PersonId_Id;
+            lblReferringTreater_HerID_HerID.Content = Properties.Resources.ctrlPatientInfo_lblReferringTreater_HerID_HerID;
             
-            lblService.Content = Resources.ctrlPatientInfo_lblService;
-            lblServiceHerId.Content = Resources.ctrlPatientInfo_lblServiceHerId;
+            lblService.Content = Properties.Resources.ctrlPatientInfo_lblService;
+            lblServiceHerId.Content = Properties.Resources.ctrlPatientInfo_lblServiceHerId;
             // The receiver service captions reuse the sender resources, so changing those strings
             // changes both columns.
-            lbl_Receiver_Service.Content = Resources.ctrlPatientInfo_lblService;
-            lbl_Receiver_ServiceHerId.Content = Resources.ctrlPatientInfo_lblServiceHerId;
+            lbl_Receiver_Service.Content = Properties.Resources.ctrlPatientInfo_lblService;
+            lbl_Receiver_ServiceHerId.Content = Properties.Resources.ctrlPatientInfo_lblServiceHerId;
         }
 
         /// <summary>
@@ -245,7 +245,7 @@ namespace Rallavik.UI.Wpf.UserControls
                 selectedRow = frm.GetSenderRow();
                 if(selectedRow != null)
                 {
-                    UserMessage.ShowInformation(Resources.ctrlPatientInfo_OnlyOneServiceAvailable);
+                    UserMessage.ShowInformation(Properties.Resources.ctrlPatientInfo_OnlyOneServiceAvailable);
                 }
             }
            

@@ -65,19 +65,19 @@ namespace Rallavik.UI.Wpf.UserControls
             // Status codes are kept as strings and bound through SelectedValuePath, so the
             // Medication.Status value must match one of these codes for the box to show a
             // selection. The list order is the order shown, not the code order.
-            ComboBoxItem item = new ComboBoxItem { Code = "1", Text = Resources.ctrlRemittanceCboPharma_Included };
+            ComboBoxItem item = new ComboBoxItem { Code = "1", Text = Properties.Resources.ctrlRemittanceCboPharma_Included };
             list.Add(item);
-            item = new ComboBoxItem { Code = "10", Text = Resources.ctrlRemittanceCboPharma_Allergicto };
+            item = new ComboBoxItem { Code = "10", Text = Properties.Resources.ctrlRemittanceCboPharma_Allergicto };
             list.Add(item);
-            item = new ComboBoxItem { Code = "2", Text = Resources.ctrlRemittanceCboPharma_Prescribed };
+            item = new ComboBoxItem { Code = "2", Text = Properties.Resources.ctrlRemittanceCboPharma_Prescribed };
             list.Add(item);
-            item = new ComboBoxItem { Code = "3", Text = Resources.ctrlRemittanceCboPharma_Recommendedtotake };
+            item = new ComboBoxItem { Code = "3", Text = Properties.Resources.ctrlRemittanceCboPharma_Recommendedtotake };
             list.Add(item);
-            item = new ComboBoxItem { Code = "4", Text = Resources.ctrlRemittanceCboPharma_Recommendedtostoptotake };
+            item = new ComboBoxItem { Code = "4", Text = Properties.Resources.ctrlRemittanceCboPharma_Recommendedtostoptotake };
             list.Add(item);
-            item = new ComboBoxItem { Code = "5", Text = Resources.ctrlRemittanceCboPharma_Usedsporadically };
+            item = new ComboBoxItem { Code = "5", Text = Properties.Resources.ctrlRemittanceCboPharma_Usedsporadically };
             list.Add(item);
-            item = new ComboBoxItem { Code = "6", Text = Resources.ctrlRemittanceCboPharma_Usedregularly };
+            item = new ComboBoxItem { Code = "6", Text = Properties.Resources.ctrlRemittanceCboPharma_Usedregularly };
             list.Add(item);
 
             cboPharmaceuticalsStatus.ItemsSource = list;
@@ -210,28 +210,28 @@ namespace Rallavik.UI.Wpf.UserControls
 
         private void Translate()
         {
-            lblPharmaceuticals.Content = Resources.ctrlRemittance_lblPharmaceuticals;
-            lblPharmaceuticalsName.Content = Resources.ctrlRemittance_lblPharmaceuticalsName;
-            lblPharmaceuticalsForm.Content = Resources.ctrlRemittance_lblPharmaceuticalsForm;
-            lblPharmaceuticalsStatus.Content = Resources.ctrlRemittance_lblPharmaceuticalsStatus;
-            lblPharmaceuticalsStrenght.Content = Resources.ctrlRemittance_lblPharmaceuticalsStrenght;
-            lblPharmaceuticalsUnit.Content = Resources.ctrlRemittance_lblPharmaceuticalsUnit;
-            lblPharmaceuticalsDosage.Content = Resources.ctrlRemittance_lblPharmaceuticalsDosage;
+            lblPharmaceuticals.Content = Properties.Resources.ctrlRemittance_lblPharmaceuticals;
+            lblPharmaceuticalsName.Content = Properties.Resources.ctrlRemittance_lblPharmaceuticalsName;
+            lblPharmaceuticalsForm.Content = Properties.Resources.ctrlRemittance_lblPharmaceuticalsForm;
+            lblPharmaceuticalsStatus.Content = Properties.Resources.ctrlRemittance_lblPharmaceuticalsStatus;
+            lblPharmaceuticalsStrenght.Content = Properties.Resources.ctrlRemittance_lblPharmaceuticalsStrenght;
+            lblPharmaceuticalsUnit.Content = Properties.Resources.ctrlRemittance_lblPharmaceuticalsUnit;
+            lblPharmaceuticalsDosage.Content = Properties.Resources.ctrlRemittance_lblPharmaceuticalsDosage;
 
-            grdDrugs_Dosage.Header = Resources.ctrlRemittance_lblPharmaceuticalsDosage;
-            grdDrugs_Form.Header = Resources.ctrlRemittance_lblPharmaceuticalsForm;
-            grdDrugs_Name.Header = Resources.ctrlRemittance_lblPharmaceuticalsName;
-            grdDrugs_Status.Header = Resources.ctrlRemittance_lblPharmaceuticalsStatus;
-            grdDrugs_Strenght.Header = Resources.ctrlRemittance_lblPharmaceuticalsStrenght;
-            grdDrugs_Unit.Header = Resources.ctrlRemittance_lblPharmaceuticalsUnit;
-            grdDrugs_UsageArea.Header = Resources.ctrlRemittance_lblPharmaceuticalsUsageArea;
-            grdDrugs_DiscontinuationDate.Header = Resources.ctrlRemittance_lblPharmaceuticalsDiscontinuationDate;
+            grdDrugs_Dosage.Header = Properties.Resources.ctrlRemittance_lblPharmaceuticalsDosage;
+            grdDrugs_Form.Header = Properties.Resources.ctrlRemittance_lblPharmaceuticalsForm;
+            grdDrugs_Name.Header = Properties.Resources.ctrlRemittance_lblPharmaceuticalsName;
+            grdDrugs_Status.Header = Properties.Resources.ctrlRemittance_lblPharmaceuticalsStatus;
+            grdDrugs_Strenght.Header = Properties.Resources.ctrlRemittance_lblPharmaceuticalsStrenght;
+            grdDrugs_Unit.Header = Properties.Resources.ctrlRemittance_lblPharmaceuticalsUnit;
+            grdDrugs_UsageArea.Header = Properties.Resources.ctrlRemittance_lblPharmaceuticalsUsageArea;
+            grdDrugs_DiscontinuationDate.Header = Properties.Resources.ctrlRemittance_lblPharmaceuticalsDiscontinuationDate;
             // This header is fixed text and does not come from the resource file like the other
             // labels.
             grdDrugs__UnstructuredList.Header = "Medisiner - sendt ustrukturerte";
 
-            btnDrugRemove.Content = Resources.ctrlRemittance_btnDrugRemove;
-            btnDrugAdd.Content = Resources.ctrlRemittance_btnDrugAdd;
+            btnDrugRemove.Content = Properties.Resources.ctrlRemittance_btnDrugRemove;
+            btnDrugAdd.Content = Properties.Resources.ctrlRemittance_btnDrugAdd;
         }
     }
 }

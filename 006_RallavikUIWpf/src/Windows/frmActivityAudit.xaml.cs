@@ -151,7 +151,7 @@ namespace Rallavik.UI.Wpf.Windows
 
         private void cmdSelectPatient_Click(object sender, RoutedEventArgs e)
         {
-            CustomerSearchResult result = OpusGlobal.Instance().OpenCustomerSearchWindow(this, OPUS.Data.Main.ActorType.Patient, false, false, "", "", SearchType.Normal);
+            CustomerSearchResult result = OpusGlobal.Instance().OpenCustomerSearchWindow(this, OPUS.Data.Main.ActorType.Patient, false, false, "", "", SearchType.Standard);
             if (result.DialogResult == System.Windows.Forms.DialogResult.OK)
             {
                 CustomerHandler customer = OpusGlobal.Instance().GetCustomer(result.CustomerID);

@@ -15,6 +15,7 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
+using CheckBox = System.Windows.Controls.CheckBox;
 
 namespace Rallavik.UI.Wpf.Windows
 {

@@ -147,8 +147,8 @@ namespace Rallavik.UI.Wpf.Windows
             itemList = new List<CboItemOpus>();
             // -1 ("all") and -2 ("no group") are fixed entries that are not rows in CategoryGroup.
             // The code elsewhere relies on real group IDs never being -1 or -2.
-            itemList.Add(new CboItemOpus(-1, Resources.frmPatientCategory_GroupAll));
-            itemList.Add(new CboItemOpus(-2, Resources.frmPatientCategory_NoGroup));
+            itemList.Add(new CboItemOpus(-1, Properties.Resources.frmPatientCategory_GroupAll));
+            itemList.Add(new CboItemOpus(-2, Properties.Resources.frmPatientCategory_NoGroup));
             foreach (DataRow r in this.ds.Tables["CategoryGroup"].Rows)
             {   
                 itemList.Add(new CboItemOpus((int)r["CategoryGroupID"], r["Name"].ToString()));
@@ -404,7 +404,7 @@ namespace Rallavik.UI.Wpf.Windows
 
         private void mnuDeleteGroup_Click(object sender, RoutedEventArgs e)
         {
-            if (UserMessage.ShowQuestion(Resources.frmPatientCategory_DeleteGroup) == System.Windows.Forms.DialogResult.Yes)
+            if (UserMessage.ShowQuestion(Properties.Resources.frmPatientCategory_DeleteGroup) == System.Windows.Forms.DialogResult.Yes)
             {
 
                 foreach (object r in this.lstGroups.SelectedItems)
@@ -481,7 +481,7 @@ namespace Rallavik.UI.Wpf.Windows
 
         private void mnuDeleteCategory_Click(object sender, RoutedEventArgs e)
         {
-            if (UserMessage.ShowQuestion(Resources.frmPatientCategory_DeleteCategory) == System.Windows.Forms.DialogResult.Yes)
+            if (UserMessage.ShowQuestion(Properties.Resources.frmPatientCategory_DeleteCategory) == System.Windows.Forms.DialogResult.Yes)
             {
                 foreach (object r in this.lstCategories.SelectedItems)
                 {
@@ -541,7 +541,7 @@ namespace Rallavik.UI.Wpf.Windows
             // this submenu item.
             int counptGroupID = (int)((System.Windows.Controls.MenuItem)sender).Tag;
 
-            if (UserMessage.ShowQuestion(Resources.frmPatientCategory_Connect + ((System.Windows.Controls.MenuItem)sender).Header) == System.Windows.Forms.DialogResult.Yes)
+            if (UserMessage.ShowQuestion(Properties.Resources.frmPatientCategory_Connect + ((System.Windows.Controls.MenuItem)sender).Header) == System.Windows.Forms.DialogResult.Yes)
             {
                 StringBuilder sql = new StringBuilder();
                 // The existence check makes connecting idempotent. Connecting a category that is
@@ -581,7 +581,7 @@ namespace Rallavik.UI.Wpf.Windows
             // rows.
             int counptGroupID = (int)((System.Windows.Controls.MenuItem)sender).Tag;
 
-            if (UserMessage.ShowQuestion(Resources.frmPatientCategory_Disconnect + ((System.Windows.Controls.MenuItem)sender).Header) == System.Windows.Forms.DialogResult.Yes)
+            if (UserMessage.ShowQuestion(Properties.Resources.frmPatientCategory_Disconnect + ((System.Windows.Controls.MenuItem)sender).Header) == System.Windows.Forms.DialogResult.Yes)
             {
 
                 StringBuilder sql = new StringBuilder();

@@ -1,0 +1,102 @@
+using System;
+using System.Collections.Generic;
+using System.Reflection;
+using System.Windows;
+using System.Windows.Controls;
+using OPUS.BusinessLogic.EventArg.OpenView;
+using OPUS.BusinessLogic.Interfaces;
+
+namespace Rallavik.UI.Wpf.Base
+{
+    /// <summary>
+    /// Written from its callers: the screens post OPUS.BusinessLogic.EventArg.OpenView.*EventArgs through the
+    /// MessageBroker and read the results back from the args after PostMessage returns. This subscriber opens the
+    /// WPF screen of each args type: the screen takes the args in its constructor (or BindData, or a view model
+    /// that becomes its DataContext); a Window is shown modal, a Page is hosted in frmMdiChild under the main form.
+    /// </summary>
+    public partial class OpenViewSubscriber : ISubscriber
+    {
+        /// <summary>
+        /// Args type to screen (and view model) names under Rallavik.UI.Wpf; names, so that the table is read
+        /// without loading WPF types.
+        /// </summary>
+        private static readonly Dictionary<Type, string[]> Views = new Dictionary<Type, string[]>
+        {
+            { typeof(OpenActivityAuditEventArgs), new[] { "Windows.frmActivityAudit" } },
+            { typeof(OpenCountyInvoicingEventArgs), new[] { "Windows.frmCountyInvoicing" } },
+            { typeof(OpenCustomerEventArgs), new[] { "Windows.ActorAdministration.frmCustomer" } },
+            { typeof(OpenDeviationStatisticsEventArgs), new[] { "View.DeviationStatisticsView", "ViewModel.DeviationStatisticsViewModel" } },
+            { typeof(OpenDialogueEventArgs), new[] { "Windows.frmDialogue" } },
+            { typeof(OpenEconomicScedularStatisticsEventArgs), new[] { "Windows.frmEconomicScedularStatistic" } },
+            { typeof(OpenFileManagementFKEventArgs), new[] { "Windows.FKFileManagement" } },
+            { typeof(OpenIcelandSjukraEventArgs), new[] { "View.IcelandSjukraView" } },
+            { typeof(OpenMessageCentralEventArgs), new[] { "Windows.frmMessageCentral" } },
+            { typeof(OpenPatientCategoryEventArgs), new[] { "Windows.frmPatientCategory" } },
+            { typeof(OpenPatientCategoryStatisticsEventArgs), new[] { "Windows.frmPatientCategoryStatistics" } },
+            { typeof(OpenPediatricResponsibilityEventArgs), new[] { "Windows.frmPediatricResponsibility" } },
+            { typeof(OpenPediatricStatisticsEventArgs), new[] { "Windows.frmPediatricsStatistics" } },
+            { typeof(OpenPerioStatisticsEventArgs), new[] { "View.PerioStatisticsView", "ViewModel.PerioStatisticsViewModel" } },
+            { typeof(OpenPreAssessmentSTBEventArgs), new[] { "Windows.frmPreAssessmentSTB" } },
+            { typeof(OpenRemittanceEventArgs), new[] { "Windows.frmRemittance" } },
+            { typeof(OpenRemittanceResponseEventArgs), new[] { "Windows.frmRemittanceResponse" } },
+            { typeof(OpenSearchFreeWorkPeriodsEventArgs), new[] { "Windows.frmSearchFreeWorkPeriods" } },
+            { typeof(OpenSelectHomeAndSectionEventArgs), new[] { "Windows.frmSelectHomeAndSection" } },
+            { typeof(OpenSmsStatusEventArgs), new[] { "View.SmsStatusView" } },
+        };
+
+        /// <summary>
+        /// Full names of the screen and, where it has one, its view model for an args type; null for other messages.
+        /// </summary>
+        public static string[] ViewFor(Type argsType)
+        {
+            string[] names;
+            if (argsType == null || !Views.TryGetValue(argsType, out names))
+                return null;
+            return Array.ConvertAll(names, n => "Rallavik.UI.Wpf." + n);
+        }
+
+        public void OnMessagePosted(object sender, EventArgs e)
+        {
+            string[] names = ViewFor(e == null ? null : e.GetType());
+            if (names == null)
+                return;
+            // A screen (or view model) whose file is still left out of the build is not in the assembly: nothing opens.
+            Type[] types = Array.ConvertAll(names, n => typeof(OpenViewSubscriber).Assembly.GetType(n));
+            if (Array.IndexOf(types, null) >= 0)
+                return;
+            Type viewType = types[0];
+
+            object view = Create(viewType, sender, e);
+            MethodInfo bind = viewType.GetMethod("BindData", new[] { e.GetType() });
+            if (bind != null)
+                bind.Invoke(view, new object[] { e });
+            if (names.Length > 1)
+                ((FrameworkElement)view).DataContext = Create(types[1], sender, e);
+
+            Window window = view as Window;
+            if (window != null)
+            {
+                window.ShowDialog();
+                return;
+            }
+            HostPage((Page)view);
+        }
+
+        /// <summary>
+        /// Hosts a page in frmMdiChild under the main form (OpenViewSubscriber.frmMdiChild.cs).
+        /// </summary>
+        partial void HostPage(Page page);
+
+        /// <summary>
+        /// The constructor taking the args, else (sender, args), else the parameterless one.
+        /// </summary>
+        private static object Create(Type type, object sender, EventArgs e)
+        {
+            if (type.GetConstructor(new[] { e.GetType() }) != null)
+                return Activator.CreateInstance(type, e);
+            if (type.GetConstructor(new[] { typeof(object), e.GetType() }) != null)
+                return Activator.CreateInstance(type, sender, e);
+            return Activator.CreateInstance(type);
+        }
+    }
+}
