@@ -64,13 +64,21 @@ namespace Rallavik.UI.Wpf.Base
             Type[] types = Array.ConvertAll(names, n => typeof(OpenViewSubscriber).Assembly.GetType(n));
             if (Array.IndexOf(types, null) >= 0)
                 return;
-            Type viewType = types[0];
+            Show(types, sender, e);
+        }
 
+        /// <summary>
+        /// Creates the screen, hands it the args and shows it. Kept apart from OnMessagePosted, which every posted
+        /// message passes, so that WPF is loaded only when a screen opens.
+        /// </summary>
+        private void Show(Type[] types, object sender, EventArgs e)
+        {
+            Type viewType = types[0];
             object view = Create(viewType, sender, e);
             MethodInfo bind = viewType.GetMethod("BindData", new[] { e.GetType() });
             if (bind != null)
                 bind.Invoke(view, new object[] { e });
-            if (names.Length > 1)
+            if (types.Length > 1)
                 ((FrameworkElement)view).DataContext = Create(types[1], sender, e);
 
             Window window = view as Window;
