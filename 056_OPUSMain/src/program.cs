@@ -19,6 +19,7 @@ namespace OPUS.Main
             Application.ThreadException += new System.Threading.ThreadExceptionEventHandler(new CustomExceptionHandler().OnThreadException);
 
             OpusGlobal.Instance();
+            OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().AddSubscriber(new Rallavik.UI.Wpf.Base.OpenViewSubscriber());
 
             DialogResult result;
             using (frmLogin login = new frmLogin(false, "", "", "", "", "", "", false, false, false))
