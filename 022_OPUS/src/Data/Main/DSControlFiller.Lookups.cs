@@ -49,6 +49,31 @@ namespace OPUS.Data.Main
             return row != null && !row.IsDisplayedNameNull() ? row.DisplayedName : string.Empty;
         }
 
+        /// <summary>
+        /// The name of the business (006 statistics rows, 055, 032): the cached list holds it as CompanyName; an empty
+        /// string when unknown or not set.
+        /// </summary>
+        public string GetBusinessDisplayedNameByBusinessID(int businessID)
+        {
+            foreach (BusinessRow row in Business)
+            {
+                if (row.RowState != DataRowState.Deleted && row.ActorID == businessID)
+                    return row.IsNull("CompanyName") ? string.Empty : row.CompanyName;
+            }
+            return string.Empty;
+        }
+
+        /// <summary>The ActorID of the employee with the licence id (006 statistics rows, 049); 0 when none.</summary>
+        public int GetEmployeeIDByLicenseID(int employeeLicenseID)
+        {
+            foreach (EmployeeRow row in Employee)
+            {
+                if (row.RowState != DataRowState.Deleted && !row.IsNull("EmployeeLicenseID") && row.EmployeeLicenseID == employeeLicenseID)
+                    return row.ActorID;
+            }
+            return 0;
+        }
+
         /// <summary>The ActorID of the business with the licence id; 0 when none.</summary>
         public int GetBusinessActorIDByLicenseID(int businessLicenseID)
         {
