@@ -41,6 +41,11 @@ namespace Syncfusion.Windows.Controls.Grid
 
         public bool ShowGroupDropArea { get; set; }
 
+        public GridDataControlModel Model
+        {
+            get { return new GridDataControlModel(this); }
+        }
+
         public event GridCellClickEventHandler CellClick;
         public event GridCellMouseControllerEventHandler CellMouseUp;
 
