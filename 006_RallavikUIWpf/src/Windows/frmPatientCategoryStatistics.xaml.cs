@@ -22,7 +22,7 @@ namespace Rallavik.UI.Wpf.Windows
     /// <summary>
     /// Interaction logic for frmPatientCategoryStatistics.xaml
     /// </summary>
-    public partial class frmPatientCategoryStatistics : frmBase
+    public partial class frmPatientCategoryStatistics : Base.frmBase
     {
         // This DataSet will contain all groups, there membership and their members
         private DataSet groupDS { get; set; }
