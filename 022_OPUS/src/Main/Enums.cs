@@ -310,6 +310,8 @@ namespace OPUS.Main
         // Written from callers (009 handlers, 055, 007): WRITE asks for both create and modify;
         // View_Protected and Levittivarning are rights of their own, each an unused bit.
         WRITE = Create | Modify,
+        // Read as Write by 006 (frmPatientCategory), 018 and 055: the same right as WRITE.
+        Write = WRITE,
         View_Protected = 1024,
         Levittivarning = 2048,
         // Written from 067 (PermissionProvider, WizardForm, ButtonPanel, frmPrintSettings): None is no permission set
@@ -319,7 +321,9 @@ namespace OPUS.Main
         Admin = 8192,
         // 008's RecordGraphicsPanel asks Execute of an execute-type entity: the Yes right under another name (070's
         // OpusDBPredef gives ExecutePerm entities the default mask 0x20, Yes; their permission types are the *_Yes ones).
-        Execute = Yes
+        Execute = Yes,
+        // Read by 006 frmCustomer: activating/deactivating a home customer, a right of its own; unused bit, new.
+        Active = 16384
     }
 
     [Serializable]
