@@ -1,0 +1,10 @@
+// Written from its callers: the members are those the code uses. Imported is 2: the import gives
+// imported customers CreationType 2 and new imported patients without one CreationType 2
+// (070 ImportFunctions.ImportCustomer, addPatientsExistInfo), and the export marks its patients Imported.
+namespace OPUS.Main
+{
+    public enum ActorCreationType
+    {
+        Imported = 2
+    }
+}
