@@ -6,6 +6,7 @@ using System.Data;
 using OPUS.BusinessLogic;
 using OPUS.General;
 using OPUS.Data.Main;
+using OPUS.Main;
 using OPUS.DataAccess.Main;
 using OPUS.DataAccess.Scheduler;
 using OPUS.DataAccess.Dental;
