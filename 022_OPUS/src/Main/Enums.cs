@@ -83,6 +83,8 @@ namespace OPUS.Main
         BasicBuild = Default,
         ALL = General,
         SE = Sweden,
+        // The Swedish build under the name 070's upgrade step Update1227 compares with.
+        OpusSweden = Sweden,
         DK = Denmark,
         FK = 0x0080,
         FT = 0x0100,
