@@ -330,13 +330,23 @@ namespace OPUS.DataAccess.ExportImport
 				"DiagnosisCode", typeof(string),
 				"ToothPosition", typeof(string),
 				"TechnicanAmount", typeof(double));
-			// the columns of ImportFunctions.ImportMaterial whose types OpusUpdate states (MaterialItem has no OpusTables definition; ArticleID, OpusArticleRegDate, ManufacturingDate, ExpireDate, BatchID, Manufacturer, OpusArticleType, ColourCode, LineNo and Measurement are not known by type)
+			// the columns of ImportFunctions.ImportMaterial, typed by the variables the procedure InsertMaterialItem
+			// (OpusSP) writes into them and by the fields OpusUpdate widens (MaterialItem has no OpusTables
+			// definition); ColourCode and Measurement are not known by type
 			AddTable(new DataTable("MaterialItem"),
 				"MaterialItemGUID", typeof(Guid),
 				"DentalRecord_ID", typeof(int),
+				"ArticleID", typeof(string),
 				"ArticleNumber", typeof(string),
 				"ArticleName", typeof(string),
 				"PrintOutText", typeof(string),
+				"OpusArticleRegDate", typeof(DateTime),
+				"ManufacturingDate", typeof(DateTime),
+				"ExpireDate", typeof(DateTime),
+				"BatchID", typeof(string),
+				"Manufacturer", typeof(string),
+				"OpusArticleType", typeof(byte),
+				"LineNo", typeof(int),
 				"Amount", typeof(string));
 			// the columns of ImportFunctions.ImportKjoBilder typed as in the other kjo tables (ID, RID, PID, BID int, Dato datetime) and text columns that OpusUpdate 1934 widens (kjoBilder has no OpusTables definition); Bilde not known by type
 			AddTable(new DataTable("kjoBilder"),
