@@ -8,10 +8,6 @@ using DevExpress.XtraEditors;
 using OPUS.BusinessLogic.Entities.MergePatients;
 using OPUS.Global;
 using OPUS.Main;
-using OPUS.UI.General.BL;
-using OPUS.UI.General.BL.Dialogs;
-using OPUS.UI.General.BL.Validation;
-using OPUS.UI.General.GUIUtil;
 using OPUS.UI.General.Properties;
 using OPUS.UI.General.Wizard;
 

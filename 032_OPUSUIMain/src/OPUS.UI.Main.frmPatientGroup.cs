@@ -127,7 +127,7 @@ namespace OPUS.UI.Main
 			this.opusButton1.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((System.Byte)(0)));
 			this.opusButton1.Location = new System.Drawing.Point(128, 112);
 			this.opusButton1.Name = "opusButton1";
-			this.permissionProvider.SetPermission(this.opusButton1, OPUS.Main.Permission.NONE);
+			this.permissionProvider.SetPermission(this.opusButton1, OPUS.Main.Permission.None);
 			this.opusButton1.Size = new System.Drawing.Size(168, 23);
 			this.opusButton1.TabIndex = 5;
 			this.opusButton1.Text = "Add patientgroup";

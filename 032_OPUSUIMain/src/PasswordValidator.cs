@@ -105,10 +105,10 @@ namespace OPUS.UI.Main
             OpusSetting s = new OpusSetting(false);
             // The interval is checked only when the site setting enables it; the days value is
             // read only in that case.
-            if ((bool)s.GetSetting(9000, (byte)settingKey.ChangePassPeriodEnabled, SettingType.SiteSetting))
+            if ((bool)s.GetSetting(9000, (byte)OtherSettings.UseShortestPeriodPasswordChange, SettingType.Application))
             {
                 DataSet dsPasswordHistory = DatabaseFactory.ExecuteDataSet("SELECT TOP 1 * from PasswordHistory WHERE ExternalUser_ID = @UserID ORDER BY RegDate DESC ", null, CreateUserIdParameters(UserID));
-                int shortestPeriodSetting = (int)s.GetSetting(9000, (byte)settingKey.ChangePassPeriodDays, SettingType.SiteSetting);
+                int shortestPeriodSetting = (int)s.GetSetting(9000, (byte)OtherSettings.ShortestPeriodPasswordChange, SettingType.Application);
                 foreach (DataRow dr in dsPasswordHistory.Tables[0].Rows)
                 {
                     // Reads row 0 rather than dr; with TOP 1 there is at most one row, so the loop
@@ -146,7 +146,7 @@ namespace OPUS.UI.Main
         {
             // Controls the strong of the password
             OpusSetting s = new OpusSetting(false);
-            if ((bool)s.GetSetting(9000, (byte)settingKey.RequireStrongPassword, SettingType.SiteSetting))
+            if ((bool)s.GetSetting(9000, (byte)OtherSettings.UseStrongPassword, SettingType.Application))
             {
                 System.Text.RegularExpressions.Regex newRegex = new System.Text.RegularExpressions.Regex(membershipProvider.PasswordStrengthRegularExpression);
                 Match match = newRegex.Match(password);
@@ -166,7 +166,7 @@ namespace OPUS.UI.Main
 
             OpusSetting s = new OpusSetting(false);
             // With expiry turned off the user's record is not read at all.
-            if ((bool)s.GetSetting(9000, (byte)settingKey.PasswordsExpire, SettingType.SiteSetting))
+            if ((bool)s.GetSetting(9000, (byte)OtherSettings.UseStrongPasswordExpires, SettingType.Application))
             {
                 DataSet dsUser = DatabaseFactory.ExecuteDataSet("SELECT * FROM ExternalUser WHERE ExternalUserID = @UserID", null, CreateUserIdParameters(UserID));
                 // Starts at MaxValue so a user with no row or only null PasswordExpires never

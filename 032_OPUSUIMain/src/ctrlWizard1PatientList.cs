@@ -127,7 +127,7 @@ namespace OPUS.UI.Main
             SetWeight(gridDuplicates, "Score", 20);
             // Without the permission the box stays hidden and unchecked, so the service requests
             // and the add dialog receive false.
-            chkAddressProtection.Visible = OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.MPP, OPUS.Main.Permission.ADDRESS_PROTECTION);
+            chkAddressProtection.Visible = OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.UIPatientRegistrationMergePatient, OPUS.Main.Permission.View_Protected);
             UpdateWizardButtons();
         }
 

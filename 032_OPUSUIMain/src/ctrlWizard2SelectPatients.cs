@@ -377,9 +377,9 @@ namespace OPUS.UI.Main
             // Primary always implies Merge, so this means the primary plus at least one other
             // record.
             if (checkedCount >= 2 && primarySelected)
-                WizardSizable?.SetWizardButtons(WizardButton.Cancel | WizardButton.Previous | WizardButton.Finish);
+                WizardSizable?.SetWizardButtons(WizardButton.Cancel | WizardButton.Back | WizardButton.Finish);
             else
-                WizardSizable?.SetWizardButtons(WizardButton.Cancel | WizardButton.Previous);
+                WizardSizable?.SetWizardButtons(WizardButton.Cancel | WizardButton.Back);
         }
 
         /// <summary>

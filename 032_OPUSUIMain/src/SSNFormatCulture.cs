@@ -1,0 +1,14 @@
+namespace OPUS.UI.Main
+{
+    // Written from its callers (OpusSSN.FormatCulture, frmMainActorBase/frmSearchNatReg designers): the personal-number
+    // format the control shows. GetFromBuild is read as the build's own format; NoFormat shows the number as typed.
+    public enum SSNFormatCulture
+    {
+        GetFromBuild = 0,
+        Sweden,
+        Norway,
+        Iceland,
+        Finland,
+        NoFormat
+    }
+}
