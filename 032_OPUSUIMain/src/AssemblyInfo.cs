@@ -10,3 +10,4 @@ using System.Runtime.InteropServices;
 [assembly: AssemblyProduct("OPUS-PPR")]
 [assembly: AssemblyTitle("OPUS.UI.Main")]
 [assembly: AssemblyCopyright("Example Health Software")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("UIMain.Tests")]

@@ -389,7 +389,9 @@ namespace OPUS.UI.Main
 		{
 			get
 			{
-				return getText();
+				// Mono's Control constructor reads the virtual Text (CreateParams) before InitializeComponent has
+				// made the boxes (.NET reads its own field there): until then the control's own text is given.
+				return txtSSNText == null ? base.Text : getText();
 			}
 			set
 			{
