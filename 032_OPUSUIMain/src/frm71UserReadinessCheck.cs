@@ -30,7 +30,7 @@ namespace OPUS.UI.Main
         private void SetColumnVisibility()
         {
             OpusCountry country = OpusGlobal.Instance().App.Country;
-            if (country != OpusCountry.SWE)
+            if (country != OpusCountry.Sweden)
             {
                 colAnonymizedTimebook.Visible = false; 
                 colSfmAdmin.Visible = false; 
@@ -38,7 +38,7 @@ namespace OPUS.UI.Main
             } 
             // Only the column is hidden. Identity numbers are still loaded and still checked for
             // duplicates.
-            if (country == OpusCountry.GBR)
+            if (country == OpusCountry.UnitedKingdom)
                 colPersonalIdentityNumber.Visible = false;
         }
 

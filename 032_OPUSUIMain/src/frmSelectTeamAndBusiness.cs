@@ -247,7 +247,7 @@ namespace OPUS.UI.Main
             this.cmdOK.ImeMode = System.Windows.Forms.ImeMode.NoControl;
             this.cmdOK.Location = new System.Drawing.Point(285, 229);
             this.cmdOK.Name = "cmdOK";
-            this.permissionProvider.SetPermission(this.cmdOK, OPUS.Main.Permission.Readable);
+            this.permissionProvider.SetPermission(this.cmdOK, OPUS.Main.Permission.Read);
             this.cmdOK.Size = new System.Drawing.Size(76, 24);
             this.cmdOK.TabIndex = 124;
             this.cmdOK.Text = "OK";
@@ -264,7 +264,7 @@ namespace OPUS.UI.Main
             this.cmdCancel.ImeMode = System.Windows.Forms.ImeMode.NoControl;
             this.cmdCancel.Location = new System.Drawing.Point(373, 229);
             this.cmdCancel.Name = "cmdCancel";
-            this.permissionProvider.SetPermission(this.cmdCancel, OPUS.Main.Permission.Readable);
+            this.permissionProvider.SetPermission(this.cmdCancel, OPUS.Main.Permission.Read);
             this.cmdCancel.Size = new System.Drawing.Size(76, 24);
             this.cmdCancel.TabIndex = 123;
             this.cmdCancel.Text = "Cancel";
