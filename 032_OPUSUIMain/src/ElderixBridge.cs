@@ -5,7 +5,7 @@ using System.Windows.Forms;
 using System.Data;
 using System.IO;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.Global;
 using OPUS.UI.General;
 using OPUS.UI.Main.Properties;
@@ -184,7 +184,7 @@ namespace OPUS.UI.Main
                     return true;
                 }
             }
-            else if (country == OpusCountry.NO)
+            else if (country == OpusCountry.Norway)
             {
                 if (FunctionExistsInList(_onlySwedishFunction, function))
                 {

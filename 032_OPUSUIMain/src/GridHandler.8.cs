@@ -8,7 +8,7 @@ using OPUS.BusinessLogic;
 using ActiveReports.Drawing;
 using MessageBoxDefinitions;
 using Rallavik.BusinessLogic.Forms;
-using OpusGlobal;
+using OPUS.Global;
 
 namespace OPUS.UI.Main
 {

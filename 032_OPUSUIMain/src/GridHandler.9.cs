@@ -7,7 +7,7 @@ using System.Windows.Forms;
 using Infragistics.Win;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.Main;
-using OPUS.OpusGlobal;
+using OPUS.Global;
 using OPUS.UI.Components;
 using OPUS.UI.General;
 using OPUS.UI.General.Interfaces;

@@ -7,7 +7,7 @@ using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.Data.Main;
-using OPUS.Data.Main.Patient;
+using static OPUS.Data.Main.Patient;
 using OPUS.DataAccess;
 using OPUS.DataAccess.Main;
 using OPUS.General;

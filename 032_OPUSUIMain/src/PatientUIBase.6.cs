@@ -7,7 +7,7 @@ using System.Windows.Forms;
 using OPUS.BusinessLogic.EventArg.OpenView;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.Data.Main;
-using OPUS.DataAccess.DBManager;
+using static OPUS.DataAccess.DBManager;
 using OPUS.Global;
 using OPUS.Main;
 using global::OPUS.UI.General;

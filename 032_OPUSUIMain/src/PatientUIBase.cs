@@ -11,7 +11,7 @@ using OPUS.BusinessLogic.Const;
 using System.Threading;
 using System.Linq;
 using OPUS.UI.General;
-using OPUS.DataAccess.DBManager;
+using static OPUS.DataAccess.DBManager;
 using OPUS.PersonService;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.BusinessLogic.Providers;

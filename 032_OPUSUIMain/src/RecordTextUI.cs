@@ -4,7 +4,7 @@ using System.Linq;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.Global;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.Main;
 using OPUS.General;
 using OPUS.UI.General;

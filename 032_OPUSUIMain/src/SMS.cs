@@ -17,7 +17,7 @@ using OPUS.UI.General;
 using OPUS.UI.Main.Properties;
 using OPUS.Crypto;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 
 namespace OPUS.UI.Main
 {

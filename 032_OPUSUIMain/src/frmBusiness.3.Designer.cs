@@ -3,7 +3,7 @@ using System.Windows.Forms;
 using Opus.Core;
 using OPUS.UI.General;
 using System.ServiceModel;
-using OpusGlobal;
+using OPUS.Global;
 
 namespace OPUS.UI.Main
 {

@@ -8,7 +8,7 @@ using System.Data.SqlClient;
 using System.Text.RegularExpressions;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
-using OPUS.DataAccess.DBManager;
+using static OPUS.DataAccess.DBManager;
 using OPUS.Global;
 using OPUS.UI.DBManager;
 using OPUS.UI.General;

@@ -2,7 +2,7 @@ using System.Data;
 using System.Windows.Forms;
 
 using OPUS.BusinessLogic;
-using OpusGlobal;
+using OPUS.Global;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.UI.General;
 using OPUS.PersonService;

@@ -8,7 +8,7 @@ using OPUS.Global;
 using System.Data.SqlClient;
 using OPUS.BusinessLogic.DA;
 using OPUS.Main;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using System.Collections.Generic;
 
 using OPUS.UI.DBManager;
@@ -82,8 +82,8 @@ namespace OPUS.UI.Main
         {
             bool showUniversityElements = false;
 
-            if (OpusGlobal.Instance().App.MinorType == MinorApplicationType.UNIVERSITY)
-                if (permissionProvider.HasAccess(OpusGlobal.Instance().Permission, Entity.PATIENT, Permission.ACCESS))
+            if (OpusGlobal.Instance().App.MinorType == MinorApplicationType.University)
+                if (permissionProvider.HasAccess(OpusGlobal.Instance().Permission, Entity.PATIENT, Permission.Permission_to_access))
                     showUniversityElements = true;
 
             this.txtTitle.Enabled = showUniversityElements;
@@ -189,7 +189,7 @@ namespace OPUS.UI.Main
                         _ortho = int.Parse(employeeRow["EmployeeType"].ToString()) == 7 ? true : false;
                         this.chkOrtho.Checked = _ortho;
 
-                        if (OpusGlobal.Instance().App.MinorType != MinorApplicationType.UNIVERSITY)
+                        if (OpusGlobal.Instance().App.MinorType != MinorApplicationType.University)
                         {
                             this.chkOrtho.Visible = false;
                             txtClass.Visible = false;
@@ -236,13 +236,13 @@ namespace OPUS.UI.Main
 				{
 					OpusGlobal global = OpusGlobal.Instance();
 
-                    bool permissions = permissionProvider.HasAccess(OpusGlobal.Instance().Permission, Entity.PATIENT, Permission.ACCESS);
+                    bool permissions = permissionProvider.HasAccess(OpusGlobal.Instance().Permission, Entity.PATIENT, Permission.Permission_to_access);
 
 
                     // Names, class, group and ortho status are written only in the university
                     // edition with the same permission that enables those fields, so other users
                     // cannot change them even if the values differ.
-                    if (OpusGlobal.Instance().App.MinorType == MinorApplicationType.UNIVERSITY & permissions)
+                    if (OpusGlobal.Instance().App.MinorType == MinorApplicationType.University & permissions)
                     {
                         global.MainWebService.SetUniEmployeeName(_employeeID, txtTitle.Text.Trim(), txtFirstName.Text.Trim(), txtLastName.Text.Trim(), txtClass.Text.Trim(), (int)cboGroup.SelectedValue);
                         global.MainWebService.SetEmployeeOrthoStatus(_employeeID, chkOrtho.Checked);

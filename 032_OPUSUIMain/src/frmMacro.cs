@@ -6,14 +6,14 @@ using System.Linq;
 using System.Windows.Forms;
 using OPUS.BusinessLogic.DA.EF;
 using OPUS.BusinessLogic.Exceptions;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.UI.General;
 using OPUS.Global;
 using OPUS.UI.Main.TreatmentList;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.Main;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.Service.Facade;
+using OPUS.Server.Facade;
 
 namespace OPUS.UI.Main
 {

@@ -6,7 +6,7 @@ namespace OPUS.UI.Main
 	using System.Web;
 	using System.Windows.Forms;
 	
-	using OPUS.DataAccess.DBManager;
+	using static OPUS.DataAccess.DBManager;
 	using OPUS.UI.General;
 	
 	public partial class frmNewPricelist : OPUS.UI.General.frmBase

@@ -1,7 +1,7 @@
 namespace OPUS.UI.Main {
 	using System;
 	using System.Windows.Forms;
-	using OPUS.DataAccess.DBManager;
+	using static OPUS.DataAccess.DBManager;
 	using OPUS.UI.General;
 	public partial class frmNewPricelist : frmBase {
 		public frmNewPricelist() {

@@ -18,7 +18,7 @@ using OPUS.UI.Main.Properties;
 
 using OPUS.UI.General;
 using OPUS.ERecepts;
-using OPUS.DataAccess.DBManager;
+using static OPUS.DataAccess.DBManager;
 
 
 namespace OPUS.UI.Main

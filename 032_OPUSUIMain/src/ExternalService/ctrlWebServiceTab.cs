@@ -8,7 +8,7 @@ using OPUS.Crypto;
 using OPUS.Data.Main;
 using OPUS.Main;
 using OPUS.UI.Main.Properties;
-using OPUS.Data.Main.Employee;
+using static OPUS.Data.Main.Employee;
 
 namespace OPUS.UI.Main.ExternalService {
     /// <summary>

@@ -3,7 +3,7 @@ using System.Data;
 using System.Windows.Forms;
 using OPUS.BusinessLogic.Enums;
 using OPUS.Data.Main;
-using OPUS.Data.WebService;
+using OPUS.WebService;
 using OPUS.General;
 using OPUS.Global;
 using OPUS.UI.General;
