@@ -9,7 +9,7 @@ using OPUS.Global;
 
 namespace OPUS.UI.Main
 {
-    public partial class frmMainActorBase : OPUS.UI.General.frmBase
+    public partial class frmMainActor : OPUS.UI.General.frmBase
     {
         /// <summary>
         /// These events let derived registration screens react to field changes on this shared form
@@ -50,7 +50,7 @@ namespace OPUS.UI.Main
         public event System.EventHandler CancelButton_click;
 
         #region Constructors and Destructor
-        public frmMainActorBase()
+        public frmMainActor()
         {
             //
             // Required for Windows Form Designer support
@@ -289,7 +289,7 @@ namespace OPUS.UI.Main
                 // Dental builds label this field as an age group, and all other builds label it as
                 // an age. Only the label changes here; whatever fills txtAge is outside this
                 // class.
-                if (global.App.MajorType == MajorApplicationType.DENTAL)
+                if (global.App.MajorType == MajorApplicationType.Dental)
                     this.lblAge.Text = General.Properties.Resources.ResText_AgeGroup + ":";
                 else
                     this.lblAge.Text = General.Properties.Resources.ResText_Age + ":";
