@@ -1,6 +1,6 @@
 namespace OPUS.UI.Main
 {
-    partial class frmMainActor
+    partial class frmMainActorBase
     {
         public OPUS.UI.General.OpusGroupBox Frame3;
         internal OPUS.UI.General.OpusLabel lblRegDate;
@@ -71,7 +71,7 @@ namespace OPUS.UI.Main
         private void InitializeComponent()
         {
             this.components = new System.ComponentModel.Container();
-            System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(frmMainActor));
+            System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(frmMainActorBase));
             this.panelOther = new OPUS.UI.General.OpusPanel();
             this.txtBuyersReference = new OPUS.UI.General.OpusTextBox();
             this.lblBuyersReference = new OPUS.UI.General.OpusLabel();

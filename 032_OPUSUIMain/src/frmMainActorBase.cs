@@ -9,7 +9,7 @@ using OPUS.Global;
 
 namespace OPUS.UI.Main
 {
-    public partial class frmMainActor : OPUS.UI.General.frmBase
+    public partial class frmMainActorBase : OPUS.UI.General.frmBase
     {
         /// <summary>
         /// These events let derived registration screens react to field changes on this shared form
@@ -50,7 +50,7 @@ namespace OPUS.UI.Main
         public event System.EventHandler CancelButton_click;
 
         #region Constructors and Destructor
-        public frmMainActor()
+        public frmMainActorBase()
         {
             //
             // Required for Windows Form Designer support
