@@ -9,7 +9,6 @@ using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Entities.MergePatients;
 using OPUS.Global;
-using OPUS.OpusService;
 using OPUS.UI.General;
 using OPUS.UI.General.Wizard;
 
