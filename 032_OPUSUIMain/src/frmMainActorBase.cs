@@ -289,7 +289,7 @@ namespace OPUS.UI.Main
                 // Dental builds label this field as an age group, and all other builds label it as
                 // an age. Only the label changes here; whatever fills txtAge is outside this
                 // class.
-                if (global.App.MajorType == MajorApplicationType.DENTAL)
+                if (global.App.MajorType == MajorApplicationType.Dental)
                     this.lblAge.Text = General.Properties.Resources.ResText_AgeGroup + ":";
                 else
                     this.lblAge.Text = General.Properties.Resources.ResText_Age + ":";
