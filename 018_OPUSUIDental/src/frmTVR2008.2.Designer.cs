@@ -301,7 +301,7 @@ namespace OPUS.UI.Dental {
             // txtNotes
             // 
             this.errorProvider.SetAllowEmpty(this.txtNotes, true);
-            this.errorProvider.SetFieldType(this.txtNotes, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtNotes, OPUS.UI.General.FieldType.Text);
             this.txtNotes.Location = new System.Drawing.Point(6, 23);
             this.errorProvider.SetMaxSize(this.txtNotes, 0);
             this.errorProvider.SetMinSize(this.txtNotes, 0);
@@ -325,7 +325,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.txtLateSendingReason, true);
             this.txtLateSendingReason.Enabled = false;
-            this.errorProvider.SetFieldType(this.txtLateSendingReason, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtLateSendingReason, OPUS.UI.General.FieldType.Text);
             this.txtLateSendingReason.Location = new System.Drawing.Point(7, 23);
             this.errorProvider.SetMaxSize(this.txtLateSendingReason, 0);
             this.errorProvider.SetMinSize(this.txtLateSendingReason, 0);
@@ -375,7 +375,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.ttxtFKHighCostAmount, true);
             this.ttxtFKHighCostAmount.BackColor = System.Drawing.SystemColors.Control;
-            this.errorProvider.SetFieldType(this.ttxtFKHighCostAmount, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.ttxtFKHighCostAmount, OPUS.UI.General.FieldType.Text);
             this.ttxtFKHighCostAmount.Location = new System.Drawing.Point(106, 81);
             this.errorProvider.SetMaxSize(this.ttxtFKHighCostAmount, 0);
             this.errorProvider.SetMinSize(this.ttxtFKHighCostAmount, 0);
@@ -398,7 +398,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.txtOpusHighCostAmount, true);
             this.txtOpusHighCostAmount.BackColor = System.Drawing.SystemColors.Control;
-            this.errorProvider.SetFieldType(this.txtOpusHighCostAmount, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtOpusHighCostAmount, OPUS.UI.General.FieldType.Text);
             this.txtOpusHighCostAmount.Location = new System.Drawing.Point(7, 81);
             this.errorProvider.SetMaxSize(this.txtOpusHighCostAmount, 0);
             this.errorProvider.SetMinSize(this.txtOpusHighCostAmount, 0);
@@ -449,7 +449,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.txtTeethCount, true);
             this.txtTeethCount.Enabled = false;
-            this.errorProvider.SetFieldType(this.txtTeethCount, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtTeethCount, OPUS.UI.General.FieldType.Text);
             this.txtTeethCount.Location = new System.Drawing.Point(140, 55);
             this.txtTeethCount.MaxLength = 2;
             this.errorProvider.SetMaxSize(this.txtTeethCount, 0);
@@ -487,7 +487,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.txtUntreatedTeethCount, true);
             this.txtUntreatedTeethCount.Enabled = false;
-            this.errorProvider.SetFieldType(this.txtUntreatedTeethCount, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtUntreatedTeethCount, OPUS.UI.General.FieldType.Text);
             this.txtUntreatedTeethCount.Location = new System.Drawing.Point(140, 78);
             this.txtUntreatedTeethCount.MaxLength = 2;
             this.errorProvider.SetMaxSize(this.txtUntreatedTeethCount, 0);
@@ -684,7 +684,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.txtPreassessmentResponse, true);
             this.txtPreassessmentResponse.Anchor = ((AnchorStyles)((AnchorStyles.Bottom | AnchorStyles.Right)));
-            this.errorProvider.SetFieldType(this.txtPreassessmentResponse, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtPreassessmentResponse, OPUS.UI.General.FieldType.Text);
             this.txtPreassessmentResponse.Location = new System.Drawing.Point(273, 546);
             this.errorProvider.SetMaxSize(this.txtPreassessmentResponse, 0);
             this.errorProvider.SetMinSize(this.txtPreassessmentResponse, 0);
@@ -710,7 +710,7 @@ namespace OPUS.UI.Dental {
             // txtRefPriceInClaim
             // 
             this.errorProvider.SetAllowEmpty(this.txtRefPriceInClaim, true);
-            this.errorProvider.SetFieldType(this.txtRefPriceInClaim, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtRefPriceInClaim, OPUS.UI.General.FieldType.Text);
             this.txtRefPriceInClaim.Location = new System.Drawing.Point(154, 3);
             this.errorProvider.SetMaxSize(this.txtRefPriceInClaim, 0);
             this.errorProvider.SetMinSize(this.txtRefPriceInClaim, 0);
@@ -750,7 +750,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.txtFKResponseMessage, true);
             this.txtFKResponseMessage.BackColor = System.Drawing.SystemColors.ControlLight;
-            this.errorProvider.SetFieldType(this.txtFKResponseMessage, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtFKResponseMessage, OPUS.UI.General.FieldType.Text);
             this.txtFKResponseMessage.Location = new System.Drawing.Point(9, 35);
             this.errorProvider.SetMaxSize(this.txtFKResponseMessage, 0);
             this.errorProvider.SetMinSize(this.txtFKResponseMessage, 0);
@@ -764,7 +764,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.txtClaimID, true);
             this.txtClaimID.BackColor = System.Drawing.SystemColors.ControlLight;
-            this.errorProvider.SetFieldType(this.txtClaimID, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtClaimID, OPUS.UI.General.FieldType.Text);
             this.txtClaimID.Location = new System.Drawing.Point(310, 16);
             this.errorProvider.SetMaxSize(this.txtClaimID, 0);
             this.errorProvider.SetMinSize(this.txtClaimID, 0);
@@ -776,7 +776,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.txtClaimAmountResult, true);
             this.txtClaimAmountResult.BackColor = System.Drawing.SystemColors.ControlLight;
-            this.errorProvider.SetFieldType(this.txtClaimAmountResult, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtClaimAmountResult, OPUS.UI.General.FieldType.Text);
             this.txtClaimAmountResult.Location = new System.Drawing.Point(310, 62);
             this.errorProvider.SetMaxSize(this.txtClaimAmountResult, 0);
             this.errorProvider.SetMinSize(this.txtClaimAmountResult, 0);
@@ -788,7 +788,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.txtClaimAmount, true);
             this.txtClaimAmount.BackColor = System.Drawing.SystemColors.ControlLight;
-            this.errorProvider.SetFieldType(this.txtClaimAmount, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtClaimAmount, OPUS.UI.General.FieldType.Text);
             this.txtClaimAmount.Location = new System.Drawing.Point(310, 39);
             this.errorProvider.SetMaxSize(this.txtClaimAmount, 0);
             this.errorProvider.SetMinSize(this.txtClaimAmount, 0);
@@ -1050,7 +1050,7 @@ namespace OPUS.UI.Dental {
             // 
             this.errorProvider.SetAllowEmpty(this.cboSTBPatientGroup, true);
             this.cboSTBPatientGroup.DisplayMember = "Text";
-            this.errorProvider.SetFieldType(this.cboSTBPatientGroup, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.cboSTBPatientGroup, OPUS.UI.General.FieldType.Text);
             this.cboSTBPatientGroup.FormattingEnabled = true;
             this.cboSTBPatientGroup.IntegralHeight = false;
             this.cboSTBPatientGroup.Location = new System.Drawing.Point(103, 65);
@@ -1083,7 +1083,7 @@ namespace OPUS.UI.Dental {
             // txtSTBAmount
             // 
             this.errorProvider.SetAllowEmpty(this.txtSTBAmount, true);
-            this.errorProvider.SetFieldType(this.txtSTBAmount, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtSTBAmount, OPUS.UI.General.FieldType.Text);
             this.txtSTBAmount.Location = new System.Drawing.Point(52, 29);
             this.errorProvider.SetMaxSize(this.txtSTBAmount, 0);
             this.errorProvider.SetMinSize(this.txtSTBAmount, 0);
@@ -1127,7 +1127,7 @@ namespace OPUS.UI.Dental {
             // txtPreAssessmentReason
             // 
             this.errorProvider.SetAllowEmpty(this.txtPreAssessmentReason, true);
-            this.errorProvider.SetFieldType(this.txtPreAssessmentReason, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.txtPreAssessmentReason, OPUS.UI.General.FieldType.Text);
             this.txtPreAssessmentReason.Location = new System.Drawing.Point(6, 19);
             this.errorProvider.SetMaxSize(this.txtPreAssessmentReason, 0);
             this.errorProvider.SetMinSize(this.txtPreAssessmentReason, 0);
@@ -1150,7 +1150,7 @@ namespace OPUS.UI.Dental {
             // cboTreatmentLocation
             // 
             this.errorProvider.SetAllowEmpty(this.cboTreatmentLocation, true);
-            this.errorProvider.SetFieldType(this.cboTreatmentLocation, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.cboTreatmentLocation, OPUS.UI.General.FieldType.Text);
             this.cboTreatmentLocation.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
             this.cboTreatmentLocation.FormattingEnabled = true;
             this.cboTreatmentLocation.IntegralHeight = false;
@@ -1174,7 +1174,7 @@ namespace OPUS.UI.Dental {
             // cboProviderRole
             // 
             this.errorProvider.SetAllowEmpty(this.cboProviderRole, true);
-            this.errorProvider.SetFieldType(this.cboProviderRole, OPUS.UI.General.FieldType.TEXT);
+            this.errorProvider.SetFieldType(this.cboProviderRole, OPUS.UI.General.FieldType.Text);
             this.cboProviderRole.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
             this.cboProviderRole.FormattingEnabled = true;
             this.cboProviderRole.IntegralHeight = false;

@@ -142,7 +142,7 @@ namespace OPUS.UI.Main
             return true;
         }
 
-        private static bool ValidateStrongPassword(OpusTextBox txtPassword, MembershipProvider membershipProvider, string password, OPUSErrorProvider errorProvider)
+        internal static bool ValidateStrongPassword(OpusTextBox txtPassword, MembershipProvider membershipProvider, string password, OPUSErrorProvider errorProvider)
         {
             // Controls the strong of the password
             OpusSetting s = new OpusSetting(false);

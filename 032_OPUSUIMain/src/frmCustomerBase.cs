@@ -72,7 +72,7 @@ namespace OPUS.UI.Main
             // txtNotes
             // 
             this.errorProvider.SetAllowEmpty(this.txtNotes, true);
-            this.errorProvider.SetFieldType(this.txtNotes, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtNotes, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtNotes, 0);
             this.errorProvider.SetMinSize(this.txtNotes, 0);
             this.txtNotes.Size = new System.Drawing.Size(223, 61);
@@ -81,21 +81,21 @@ namespace OPUS.UI.Main
             // txtFirstName
             // 
             this.errorProvider.SetAllowEmpty(this.txtFirstName, true);
-            this.errorProvider.SetFieldType(this.txtFirstName, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtFirstName, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtFirstName, 0);
             this.errorProvider.SetMinSize(this.txtFirstName, 0);
             // 
             // txtLastName
             // 
             this.errorProvider.SetAllowEmpty(this.txtLastName, true);
-            this.errorProvider.SetFieldType(this.txtLastName, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtLastName, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtLastName, 0);
             this.errorProvider.SetMinSize(this.txtLastName, 0);
             // 
             // cboSex
             // 
             this.errorProvider.SetAllowEmpty(this.cboSex, true);
-            this.errorProvider.SetFieldType(this.cboSex, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.cboSex, OPUS.UI.General.FieldType.String);
             this.cboSex.Location = new System.Drawing.Point(111, 154);
             this.errorProvider.SetMaxSize(this.cboSex, 0);
             this.errorProvider.SetMinSize(this.cboSex, 0);
@@ -130,7 +130,7 @@ namespace OPUS.UI.Main
             // txtAddress1
             // 
             this.errorProvider.SetAllowEmpty(this.txtAddress1, true);
-            this.errorProvider.SetFieldType(this.txtAddress1, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtAddress1, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtAddress1, 0);
             this.errorProvider.SetMinSize(this.txtAddress1, 0);
             this.txtAddress1.TabIndex = 14;
@@ -138,14 +138,14 @@ namespace OPUS.UI.Main
             // txtInitials
             // 
             this.errorProvider.SetAllowEmpty(this.txtInitials, true);
-            this.errorProvider.SetFieldType(this.txtInitials, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtInitials, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtInitials, 0);
             this.errorProvider.SetMinSize(this.txtInitials, 0);
             // 
             // txtTitle
             // 
             this.errorProvider.SetAllowEmpty(this.txtTitle, true);
-            this.errorProvider.SetFieldType(this.txtTitle, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtTitle, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtTitle, 0);
             this.errorProvider.SetMinSize(this.txtTitle, 0);
             // 
@@ -157,14 +157,14 @@ namespace OPUS.UI.Main
             // txtCompanyName
             // 
             this.errorProvider.SetAllowEmpty(this.txtCompanyName, true);
-            this.errorProvider.SetFieldType(this.txtCompanyName, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtCompanyName, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtCompanyName, 0);
             this.errorProvider.SetMinSize(this.txtCompanyName, 0);
             // 
             // txtOrgNo
             // 
             this.errorProvider.SetAllowEmpty(this.txtOrgNo, true);
-            this.errorProvider.SetFieldType(this.txtOrgNo, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtOrgNo, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtOrgNo, 0);
             this.errorProvider.SetMinSize(this.txtOrgNo, 0);
             // 
@@ -187,7 +187,7 @@ namespace OPUS.UI.Main
             // txtAccountNumber
             // 
             this.errorProvider.SetAllowEmpty(this.txtAccountNumber, true);
-            this.errorProvider.SetFieldType(this.txtAccountNumber, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtAccountNumber, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtAccountNumber, 0);
             this.errorProvider.SetMinSize(this.txtAccountNumber, 0);
             this.txtAccountNumber.TabIndex = 10;
@@ -199,7 +199,7 @@ namespace OPUS.UI.Main
             // txtAge
             // 
             this.errorProvider.SetAllowEmpty(this.txtAge, true);
-            this.errorProvider.SetFieldType(this.txtAge, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtAge, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtAge, 0);
             this.errorProvider.SetMinSize(this.txtAge, 0);
             // 
@@ -221,7 +221,7 @@ namespace OPUS.UI.Main
             // txtEmail
             // 
             this.errorProvider.SetAllowEmpty(this.txtEmail, true);
-            this.errorProvider.SetFieldType(this.txtEmail, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtEmail, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtEmail, 0);
             this.errorProvider.SetMinSize(this.txtEmail, 0);
             this.txtEmail.TabIndex = 12;
@@ -234,7 +234,7 @@ namespace OPUS.UI.Main
             // txtWorkplace
             // 
             this.errorProvider.SetAllowEmpty(this.txtWorkplace, true);
-            this.errorProvider.SetFieldType(this.txtWorkplace, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtWorkplace, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtWorkplace, 0);
             this.errorProvider.SetMinSize(this.txtWorkplace, 0);
             this.txtWorkplace.TabIndex = 13;
@@ -242,7 +242,7 @@ namespace OPUS.UI.Main
             // txtCity
             // 
             this.errorProvider.SetAllowEmpty(this.txtCity, true);
-            this.errorProvider.SetFieldType(this.txtCity, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtCity, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtCity, 0);
             this.errorProvider.SetMinSize(this.txtCity, 0);
             this.txtCity.TabIndex = 16;
@@ -258,35 +258,35 @@ namespace OPUS.UI.Main
             // txtAddress2
             // 
             this.errorProvider.SetAllowEmpty(this.txtAddress2, true);
-            this.errorProvider.SetFieldType(this.txtAddress2, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtAddress2, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtAddress2, 0);
             this.errorProvider.SetMinSize(this.txtAddress2, 0);
             // 
             // txtMunicipalityCode
             // 
             this.errorProvider.SetAllowEmpty(this.txtMunicipalityCode, true);
-            this.errorProvider.SetFieldType(this.txtMunicipalityCode, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtMunicipalityCode, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtMunicipalityCode, 0);
             this.errorProvider.SetMinSize(this.txtMunicipalityCode, 0);
             // 
             // txtMunicipality
             // 
             this.errorProvider.SetAllowEmpty(this.txtMunicipality, true);
-            this.errorProvider.SetFieldType(this.txtMunicipality, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtMunicipality, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtMunicipality, 0);
             this.errorProvider.SetMinSize(this.txtMunicipality, 0);
             // 
             // txtEmailPRIVILIX
             // 
             this.errorProvider.SetAllowEmpty(this.txtEmailPRIVILIX, true);
-            this.errorProvider.SetFieldType(this.txtEmailPRIVILIX, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtEmailPRIVILIX, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.txtEmailPRIVILIX, 0);
             this.errorProvider.SetMinSize(this.txtEmailPRIVILIX, 0);
             // 
             // cboMunicipalityCode
             // 
             this.errorProvider.SetAllowEmpty(this.cboMunicipalityCode, true);
-            this.errorProvider.SetFieldType(this.cboMunicipalityCode, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.cboMunicipalityCode, OPUS.UI.General.FieldType.String);
             this.errorProvider.SetMaxSize(this.cboMunicipalityCode, 0);
             this.errorProvider.SetMinSize(this.cboMunicipalityCode, 0);
             // 
@@ -329,7 +329,7 @@ namespace OPUS.UI.Main
             this.errorProvider.SetAllowEmpty(this.txtFirmBaseNo, true);
             this.txtFirmBaseNo.BackColor = System.Drawing.SystemColors.Window;
             this.txtFirmBaseNo.Cursor = System.Windows.Forms.Cursors.IBeam;
-            this.errorProvider.SetFieldType(this.txtFirmBaseNo, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtFirmBaseNo, OPUS.UI.General.FieldType.String);
             this.txtFirmBaseNo.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F);
             this.txtFirmBaseNo.ForeColor = System.Drawing.SystemColors.WindowText;
             this.txtFirmBaseNo.Location = new System.Drawing.Point(5, 17);
@@ -359,7 +359,7 @@ namespace OPUS.UI.Main
             // 
             this.errorProvider.SetAllowEmpty(this.cboEmployee, true);
             this.cboEmployee.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
-            this.errorProvider.SetFieldType(this.cboEmployee, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.cboEmployee, OPUS.UI.General.FieldType.String);
             this.cboEmployee.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F);
             this.cboEmployee.IntegralHeight = false;
             this.cboEmployee.ItemHeight = 13;

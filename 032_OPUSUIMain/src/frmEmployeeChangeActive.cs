@@ -530,7 +530,7 @@ namespace OPUS.UI.Main
             this.errorProvider.SetAllowEmpty(this.txtInitials, true);
             this.txtInitials.BackColor = System.Drawing.SystemColors.Window;
             this.txtInitials.Cursor = System.Windows.Forms.Cursors.IBeam;
-            this.errorProvider.SetFieldType(this.txtInitials, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtInitials, OPUS.UI.General.FieldType.String);
             this.txtInitials.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
             this.txtInitials.ForeColor = System.Drawing.SystemColors.WindowText;
             this.txtInitials.Location = new System.Drawing.Point(164, 105);
@@ -597,7 +597,7 @@ namespace OPUS.UI.Main
             this.errorProvider.SetAllowEmpty(this.txtLastName, true);
             this.txtLastName.BackColor = System.Drawing.SystemColors.Control;
             this.txtLastName.Cursor = System.Windows.Forms.Cursors.IBeam;
-            this.errorProvider.SetFieldType(this.txtLastName, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtLastName, OPUS.UI.General.FieldType.String);
             this.txtLastName.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
             this.txtLastName.ForeColor = System.Drawing.SystemColors.WindowText;
             this.txtLastName.Location = new System.Drawing.Point(12, 65);
@@ -617,7 +617,7 @@ namespace OPUS.UI.Main
             this.errorProvider.SetAllowEmpty(this.txtID, true);
             this.txtID.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(255)))), ((int)(((byte)(255)))), ((int)(((byte)(192)))));
             this.txtID.Cursor = System.Windows.Forms.Cursors.IBeam;
-            this.errorProvider.SetFieldType(this.txtID, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtID, OPUS.UI.General.FieldType.String);
             this.txtID.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
             this.txtID.ForeColor = System.Drawing.SystemColors.WindowText;
             this.txtID.Location = new System.Drawing.Point(12, 25);
@@ -637,7 +637,7 @@ namespace OPUS.UI.Main
             this.errorProvider.SetAllowEmpty(this.txtFirstName, true);
             this.txtFirstName.BackColor = System.Drawing.SystemColors.Control;
             this.txtFirstName.Cursor = System.Windows.Forms.Cursors.IBeam;
-            this.errorProvider.SetFieldType(this.txtFirstName, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtFirstName, OPUS.UI.General.FieldType.String);
             this.txtFirstName.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
             this.txtFirstName.ForeColor = System.Drawing.SystemColors.WindowText;
             this.txtFirstName.Location = new System.Drawing.Point(164, 65);
@@ -657,7 +657,7 @@ namespace OPUS.UI.Main
             this.errorProvider.SetAllowEmpty(this.txtTitle, true);
             this.txtTitle.BackColor = System.Drawing.SystemColors.Control;
             this.txtTitle.Cursor = System.Windows.Forms.Cursors.IBeam;
-            this.errorProvider.SetFieldType(this.txtTitle, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtTitle, OPUS.UI.General.FieldType.String);
             this.txtTitle.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
             this.txtTitle.ForeColor = System.Drawing.SystemColors.WindowText;
             this.txtTitle.Location = new System.Drawing.Point(12, 105);
@@ -776,7 +776,7 @@ namespace OPUS.UI.Main
             // 
             this.errorProvider.SetAllowEmpty(this.cboGroup, true);
             this.cboGroup.Enabled = false;
-            this.errorProvider.SetFieldType(this.cboGroup, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.cboGroup, OPUS.UI.General.FieldType.String);
             this.cboGroup.FormattingEnabled = true;
             this.cboGroup.Location = new System.Drawing.Point(98, 25);
             this.errorProvider.SetMaxSize(this.cboGroup, 0);
@@ -789,7 +789,7 @@ namespace OPUS.UI.Main
             // txtClass
             // 
             this.errorProvider.SetAllowEmpty(this.txtClass, true);
-            this.errorProvider.SetFieldType(this.txtClass, OPUS.UI.General.FieldType.STRING);
+            this.errorProvider.SetFieldType(this.txtClass, OPUS.UI.General.FieldType.String);
             this.txtClass.Location = new System.Drawing.Point(225, 25);
             this.errorProvider.SetMaxSize(this.txtClass, 0);
             this.errorProvider.SetMinSize(this.txtClass, 0);

@@ -10,6 +10,7 @@ using System.Windows.Forms;
 
 namespace OPUS.UI.Main.Helper
 {
+    using User = OPUS.Data.Main.User;
 	public class RadiographicRequest
 	{
 		private OpusGlobal _opusGlobal = OpusGlobal.Instance();
