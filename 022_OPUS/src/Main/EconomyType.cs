@@ -35,6 +35,9 @@ namespace OPUS.Main
         economySwedenTandOrtopedi = 27,
         economySwedenLANVIVIOFunk = 28,
         economySwedenOrtopedi = 29,
-        economySwedenLANVIVIO = 30
+        economySwedenLANVIVIO = 30,
+        // Added for 056's frmOPUS.Translate (economy button): NoEconomy is None; Classic (the classic economy module) new.
+        NoEconomy = None,
+        Classic = 31
     }
 }

@@ -183,7 +183,11 @@ namespace OPUS.Main
         University = 1,
         Military = 2,
         Shop = 4,
-        StandAlone = 8
+        StandAlone = 8,
+        // Written from 056's frmOPUS (Translate, SetPermissions): UniversityApp is University; SkuespillerEngine an
+        // unused bit, new.
+        UniversityApp = University,
+        SkuespillerEngine = 16
     }
 
     [Serializable]
@@ -305,7 +309,14 @@ namespace OPUS.Main
         // (NotSet); Permission_to_access and Admin are rights of their own, unused bits, new.
         None = NotSet,
         Permission_to_access = 4096,
-        Admin = 8192
+        Admin = 8192,
+        // Written from 056's frmOPUS SetPermissions (and 032, 018, 055): Edit is the right to modify, Write the same as
+        // WRITE; Print is a right of its own, an unused bit, new.
+        Edit = Modify,
+        Write = WRITE,
+        Print = 16384,
+        // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
+        New = Create
     }
 
     [Serializable]
