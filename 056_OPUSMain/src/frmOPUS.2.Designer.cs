@@ -470,13 +470,11 @@ namespace OPUS.Main
             this.menuFile.Name = "menuFile";
             this.menuFile.Size = new System.Drawing.Size(37, 20);
             this.menuFile.Text = "File";
-            this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // mnuSelectEmployee
             this.mnuSelectEmployee.Name = "mnuSelectEmployee";
             this.mnuSelectEmployee.ShortcutKeys = System.Windows.Forms.Keys.F3;
             this.mnuSelectEmployee.Size = new System.Drawing.Size(216, 22);
             this.mnuSelectEmployee.Text = "Select user";
-            this.mnuSelectEmployee.Click += new System.EventHandler(this.mnuSelectEmployee_Click);
             // mnuUpdate
             this.mnuUpdate.Name = "mnuUpdate";
             this.mnuUpdate.ShortcutKeys = System.Windows.Forms.Keys.F5;
@@ -488,37 +486,31 @@ namespace OPUS.Main
             this.mnuCloseOpenWindows.ShortcutKeys = System.Windows.Forms.Keys.F11;
             this.mnuCloseOpenWindows.Size = new System.Drawing.Size(216, 22);
             this.mnuCloseOpenWindows.Text = "Close open windows";
-            this.mnuCloseOpenWindows.Click += new System.EventHandler(this.mnuCloseOpenWindows_Click);
             // mnuLogOut
             this.mnuLogOut.Name = "mnuLogOut";
             this.mnuLogOut.ShortcutKeys = System.Windows.Forms.Keys.F12;
             this.mnuLogOut.Size = new System.Drawing.Size(216, 22);
             this.mnuLogOut.Text = "Log Out";
-            this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
             // mnuRegCard
             this.mnuRegCard.Name = "mnuRegCard";
             this.mnuRegCard.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.P | System.Windows.Forms.Keys.Control)));
             this.mnuRegCard.Size = new System.Drawing.Size(216, 22);
             this.mnuRegCard.Text = "Reg. Card";
-            this.mnuRegCard.Click += new System.EventHandler(this.mnuRegCard_Click);
             // mnuHealthDeclaration1
             this.mnuHealthDeclaration1.Name = "mnuHealthDeclaration1";
             this.mnuHealthDeclaration1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.H | System.Windows.Forms.Keys.Control)));
             this.mnuHealthDeclaration1.Size = new System.Drawing.Size(216, 22);
             this.mnuHealthDeclaration1.Text = "Health Declaration";
-            this.mnuHealthDeclaration1.Click += new System.EventHandler(this.mnuHealthDeclaration1_Click);
             // mnuDentalRecord1
             this.mnuDentalRecord1.Name = "mnuDentalRecord1";
             this.mnuDentalRecord1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.J | System.Windows.Forms.Keys.Control)));
             this.mnuDentalRecord1.Size = new System.Drawing.Size(216, 22);
             this.mnuDentalRecord1.Text = "Dental Record";
-            this.mnuDentalRecord1.Click += new System.EventHandler(this.mnuDentalRecord1_Click);
             // mnuAppointmentBook1
             this.mnuAppointmentBook1.Name = "mnuAppointmentBook1";
             this.mnuAppointmentBook1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.T | System.Windows.Forms.Keys.Control)));
             this.mnuAppointmentBook1.Size = new System.Drawing.Size(216, 22);
             this.mnuAppointmentBook1.Text = "Appointment Book";
-            this.mnuAppointmentBook1.Click += new System.EventHandler(this.mnuAppointmentBook1_Click);
             // toolStripSeparator2
             this.toolStripSeparator2.Name = "toolStripSeparator2";
             this.toolStripSeparator2.Size = new System.Drawing.Size(213, 6);
@@ -554,25 +546,21 @@ namespace OPUS.Main
             this.menuArchive.Name = "menuArchive";
             this.menuArchive.Size = new System.Drawing.Size(59, 20);
             this.menuArchive.Text = "Archive";
-            this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // mnuNewCard
             this.mnuNewCard.Name = "mnuNewCard";
             this.mnuNewCard.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.N | System.Windows.Forms.Keys.Control)));
             this.mnuNewCard.Size = new System.Drawing.Size(202, 22);
             this.mnuNewCard.Text = "New Card";
-            this.mnuNewCard.Click += new System.EventHandler(this.mnuNewCard_Click);
             // mnuSelectPatient
             this.mnuSelectPatient.Name = "mnuSelectPatient";
             this.mnuSelectPatient.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.A | System.Windows.Forms.Keys.Control)));
             this.mnuSelectPatient.Size = new System.Drawing.Size(202, 22);
             this.mnuSelectPatient.Text = "Select Patient";
-            this.mnuSelectPatient.Click += new System.EventHandler(this.mnuSelectPatient_Click);
             // mnuToday
             this.mnuToday.Name = "mnuToday";
             this.mnuToday.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.D | System.Windows.Forms.Keys.Control)));
             this.mnuToday.Size = new System.Drawing.Size(202, 22);
             this.mnuToday.Text = "Today\'s patients";
-            this.mnuToday.Click += new System.EventHandler(this.mnuToday_Click);
             // menuAccounting
             this.menuAccounting.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuCashCardPayment,
@@ -608,13 +596,11 @@ namespace OPUS.Main
             this.menuAccounting.Name = "menuAccounting";
             this.menuAccounting.Size = new System.Drawing.Size(81, 20);
             this.menuAccounting.Text = "Accounting";
-            this.menuAccounting.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // mnuCashCardPayment
             this.mnuCashCardPayment.Name = "mnuCashCardPayment";
             this.mnuCashCardPayment.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.K | System.Windows.Forms.Keys.Control)));
             this.mnuCashCardPayment.Size = new System.Drawing.Size(248, 22);
             this.mnuCashCardPayment.Text = "Cash/Card Payment";
-            this.mnuCashCardPayment.Click += new System.EventHandler(this.mnuCashCardPayment_Click);
             // mnuInvoicing
             this.mnuInvoicing.Name = "mnuInvoicing";
             this.mnuInvoicing.Size = new System.Drawing.Size(248, 22);
@@ -624,12 +610,10 @@ namespace OPUS.Main
             this.mnuCompletedTreatmentInvoicing.Name = "mnuCompletedTreatmentInvoicing";
             this.mnuCompletedTreatmentInvoicing.Size = new System.Drawing.Size(248, 22);
             this.mnuCompletedTreatmentInvoicing.Text = "Completed Treatment Invoicing";
-            this.mnuCompletedTreatmentInvoicing.Click += new System.EventHandler(this._cmdInvoice_Click);
             // mnuPlannedTreatmentInvoicing
             this.mnuPlannedTreatmentInvoicing.Name = "mnuPlannedTreatmentInvoicing";
             this.mnuPlannedTreatmentInvoicing.Size = new System.Drawing.Size(248, 22);
             this.mnuPlannedTreatmentInvoicing.Text = "Planned Treatment Invoicing";
-            this.mnuPlannedTreatmentInvoicing.Click += new System.EventHandler(this.mnuPlannedTreatmentInvoicing_Click);
             // mnuCountyInvoicing
             this.mnuCountyInvoicing.Name = "mnuCountyInvoicing";
             this.mnuCountyInvoicing.Size = new System.Drawing.Size(248, 22);
@@ -640,7 +624,6 @@ namespace OPUS.Main
             this.mnuInvoicePayment.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.B | System.Windows.Forms.Keys.Control)));
             this.mnuInvoicePayment.Size = new System.Drawing.Size(248, 22);
             this.mnuInvoicePayment.Text = "Pay&ment";
-            this.mnuInvoicePayment.Click += new System.EventHandler(this.mnuInvoicePayment_Click_1);
             // menuAutomaticEntryOfPayments
             this.menuAutomaticEntryOfPayments.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuReadFile,
@@ -654,47 +637,39 @@ namespace OPUS.Main
             this.menuAutomaticEntryOfPayments.Size = new System.Drawing.Size(248, 22);
             this.menuAutomaticEntryOfPayments.Text = "Automatic entry of payments";
             this.menuAutomaticEntryOfPayments.Visible = false;
-            this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
             // mnuReadFile
             this.mnuReadFile.Name = "mnuReadFile";
             this.mnuReadFile.Size = new System.Drawing.Size(143, 22);
             this.mnuReadFile.Text = "Read file";
-            this.mnuReadFile.Click += new System.EventHandler(this.mnuReadFile_Click);
             // mnuShowReports
             this.mnuShowReports.Name = "mnuShowReports";
             this.mnuShowReports.Size = new System.Drawing.Size(143, 22);
             this.mnuShowReports.Text = "Show reports";
-            this.mnuShowReports.Click += new System.EventHandler(this.mnuShowReports_Click);
             // mnuCredicare
             this.mnuCredicare.Name = "mnuCredicare";
             this.mnuCredicare.Size = new System.Drawing.Size(143, 22);
             this.mnuCredicare.Text = "Credicare";
             this.mnuCredicare.Visible = false;
-            this.mnuCredicare.Click += new System.EventHandler(this.mnuCredicare_Click);
             // mnuSveaFinans
             this.mnuSveaFinans.Name = "mnuSveaFinans";
             this.mnuSveaFinans.Size = new System.Drawing.Size(143, 22);
             this.mnuSveaFinans.Text = "Svea Finans";
             this.mnuSveaFinans.Visible = false;
-            this.mnuSveaFinans.Click += new System.EventHandler(this.mnuSveaFinans_Click);
             // mnuPayzmart
             this.mnuPayzmart.Name = "mnuPayzmart";
             this.mnuPayzmart.Size = new System.Drawing.Size(143, 22);
             this.mnuPayzmart.Text = "Payzmart";
             this.mnuPayzmart.Visible = false;
-            this.mnuPayzmart.Click += new System.EventHandler(this.mnuPayzmart_Click);
             // mnuPayEx
             this.mnuPayEx.Name = "mnuPayEx";
             this.mnuPayEx.Size = new System.Drawing.Size(143, 22);
             this.mnuPayEx.Text = "PayEx";
             this.mnuPayEx.Visible = false;
-            this.mnuPayEx.Click += new System.EventHandler(this.mnuPayEx_Click);
             // mnuRivr
             this.mnuRivr.Name = "mnuRivr";
             this.mnuRivr.Size = new System.Drawing.Size(143, 22);
             this.mnuRivr.Text = "Rivr";
             this.mnuRivr.Visible = false;
-            this.mnuRivr.Click += new System.EventHandler(this.mnuRivr_Click);
             // toolStripSeparator5
             this.toolStripSeparator5.Name = "toolStripSeparator5";
             this.toolStripSeparator5.Size = new System.Drawing.Size(245, 6);
@@ -703,53 +678,44 @@ namespace OPUS.Main
             this.mnuTurnoverSurvey.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.O | System.Windows.Forms.Keys.Control)));
             this.mnuTurnoverSurvey.Size = new System.Drawing.Size(248, 22);
             this.mnuTurnoverSurvey.Text = "Turnover Survey";
-            this.mnuTurnoverSurvey.Click += new System.EventHandler(this.mnuTurnoverSurvay_Click);
             // mnuPaymentSurvey
             this.mnuPaymentSurvey.Name = "mnuPaymentSurvey";
             this.mnuPaymentSurvey.Size = new System.Drawing.Size(248, 22);
             this.mnuPaymentSurvey.Text = "Payment Survey";
             this.mnuPaymentSurvey.Visible = false;
-            this.mnuPaymentSurvey.Click += new System.EventHandler(this.mnuPaymentSurvey_Click);
             // mnuPaymentSurvey2
             this.mnuPaymentSurvey2.Name = "mnuPaymentSurvey2";
             this.mnuPaymentSurvey2.Size = new System.Drawing.Size(248, 22);
             this.mnuPaymentSurvey2.Text = "Turnover Survey 2";
-            this.mnuPaymentSurvey2.Click += new System.EventHandler(this.mnuTurnoverSurvey2_Click);
             // mnuPayableSurvey
             this.mnuPayableSurvey.Name = "mnuPayableSurvey";
             this.mnuPayableSurvey.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.R | System.Windows.Forms.Keys.Control)));
             this.mnuPayableSurvey.Size = new System.Drawing.Size(248, 22);
             this.mnuPayableSurvey.Text = "Payable Survey";
-            this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // mnuPatientBalanceReport
             this.mnuPatientBalanceReport.Name = "mnuPatientBalanceReport";
             this.mnuPatientBalanceReport.Size = new System.Drawing.Size(248, 22);
             this.mnuPatientBalanceReport.Text = "Patient Balance Report";
-            this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
             // mnuOpusEconomy
             this.mnuOpusEconomy.Name = "mnuOpusEconomy";
             this.mnuOpusEconomy.Size = new System.Drawing.Size(248, 22);
             this.mnuOpusEconomy.Text = "OpusEconomy";
             this.mnuOpusEconomy.Visible = false;
-            this.mnuOpusEconomy.Click += new System.EventHandler(this.mnuOpusEconomy_Click);
             // mnuClaimFK_FK65Plus_Patient
             this.mnuClaimFK_FK65Plus_Patient.Name = "mnuClaimFK_FK65Plus_Patient";
             this.mnuClaimFK_FK65Plus_Patient.Size = new System.Drawing.Size(248, 22);
             this.mnuClaimFK_FK65Plus_Patient.Text = "ClaimFK_FK65Plus_Patient";
             this.mnuClaimFK_FK65Plus_Patient.Visible = false;
-            this.mnuClaimFK_FK65Plus_Patient.Click += new System.EventHandler(this.mnuClaimFK_FK65Plus_Patient_Click);
             // mnuReconciliation
             this.mnuReconciliation.Name = "mnuReconciliation";
             this.mnuReconciliation.Size = new System.Drawing.Size(248, 22);
             this.mnuReconciliation.Text = "Reconciliation";
             this.mnuReconciliation.Visible = false;
-            this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
             // mnuReprintReconciliation
             this.mnuReprintReconciliation.Name = "mnuReprintReconciliation";
             this.mnuReprintReconciliation.Size = new System.Drawing.Size(248, 22);
             this.mnuReprintReconciliation.Text = "Reprint reconciliation";
             this.mnuReprintReconciliation.Visible = false;
-            this.mnuReprintReconciliation.Click += new System.EventHandler(this.mnuReprintReconciliation_Click);
             // toolStripSeparator6
             this.toolStripSeparator6.Name = "toolStripSeparator6";
             this.toolStripSeparator6.Size = new System.Drawing.Size(245, 6);
@@ -757,12 +723,10 @@ namespace OPUS.Main
             this.mnuInitialBalance.Name = "mnuInitialBalance";
             this.mnuInitialBalance.Size = new System.Drawing.Size(248, 22);
             this.mnuInitialBalance.Text = "Initial Balance";
-            this.mnuInitialBalance.Click += new System.EventHandler(this.menuInitialBalance_Click);
             // mnuCalculator
             this.mnuCalculator.Name = "mnuCalculator";
             this.mnuCalculator.Size = new System.Drawing.Size(248, 22);
             this.mnuCalculator.Text = "Calculator";
-            this.mnuCalculator.Click += new System.EventHandler(this.mnuCalculator_Click);
             // mnuHCP
             this.mnuHCP.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuInitialComp2008,
@@ -777,25 +741,21 @@ namespace OPUS.Main
             this.mnuInitialComp2008.Size = new System.Drawing.Size(238, 22);
             this.mnuInitialComp2008.Text = "Initial \'högkostnadsskydd 2008\'";
             this.mnuInitialComp2008.Visible = false;
-            this.mnuInitialComp2008.Click += new System.EventHandler(this.mnuInitialComp2008_Click);
             // mnuInitialComp2
             this.mnuInitialComp2.Name = "mnuInitialComp2";
             this.mnuInitialComp2.Size = new System.Drawing.Size(238, 22);
             this.mnuInitialComp2.Text = "Initial \'högkostnadsskydd 65+\'";
             this.mnuInitialComp2.Visible = false;
-            this.mnuInitialComp2.Click += new System.EventHandler(this.mnuInitialComp2_Click);
             // mnuInitialComp1
             this.mnuInitialComp1.Name = "mnuInitialComp1";
             this.mnuInitialComp1.Size = new System.Drawing.Size(238, 22);
             this.mnuInitialComp1.Text = "Initial \'Karens\' Amount";
             this.mnuInitialComp1.Visible = false;
-            this.mnuInitialComp1.Click += new System.EventHandler(this.mnuInitialComp1_Click);
             // mnuPartialInvoice
             this.mnuPartialInvoice.Name = "mnuPartialInvoice";
             this.mnuPartialInvoice.Size = new System.Drawing.Size(248, 22);
             this.mnuPartialInvoice.Text = "Partial Invoice Sent";
             this.mnuPartialInvoice.Visible = false;
-            this.mnuPartialInvoice.Click += new System.EventHandler(this.mnuPartialInvoice_Click);
             // mnuStartTreatmentPeriod
             this.mnuStartTreatmentPeriod.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuTreatmentPeriodTVR2008,
@@ -808,19 +768,16 @@ namespace OPUS.Main
             this.mnuTreatmentPeriodTVR2008.Size = new System.Drawing.Size(238, 22);
             this.mnuTreatmentPeriodTVR2008.Text = "Start av ersättningsperiod  2008";
             this.mnuTreatmentPeriodTVR2008.Visible = false;
-            this.mnuTreatmentPeriodTVR2008.Click += new System.EventHandler(this.mnuTreatmentPeriodTVR2008_Click);
             // mnuTreatmentPeriod
             this.mnuTreatmentPeriod.Name = "mnuTreatmentPeriod";
             this.mnuTreatmentPeriod.Size = new System.Drawing.Size(238, 22);
             this.mnuTreatmentPeriod.Text = "Treatment Period Start Date";
             this.mnuTreatmentPeriod.Visible = false;
-            this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
             // mnuTreatmentPeriod2
             this.mnuTreatmentPeriod2.Name = "mnuTreatmentPeriod2";
             this.mnuTreatmentPeriod2.Size = new System.Drawing.Size(248, 22);
             this.mnuTreatmentPeriod2.Text = "Treatment period start";
             this.mnuTreatmentPeriod2.Visible = false;
-            this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
             // mnuIcelandSjukra
             this.mnuIcelandSjukra.Name = "mnuIcelandSjukra";
             this.mnuIcelandSjukra.Size = new System.Drawing.Size(248, 22);
@@ -832,25 +789,21 @@ namespace OPUS.Main
             this.mnuFKRecord.Size = new System.Drawing.Size(248, 22);
             this.mnuFKRecord.Text = "\'FK\' Record";
             this.mnuFKRecord.Visible = false;
-            this.mnuFKRecord.Click += new System.EventHandler(this.mnuFKRecord_Click);
             // mnuFKRecord65
             this.mnuFKRecord65.Name = "mnuFKRecord65";
             this.mnuFKRecord65.Size = new System.Drawing.Size(248, 22);
             this.mnuFKRecord65.Text = "\'FK\' Record 65+";
             this.mnuFKRecord65.Visible = false;
-            this.mnuFKRecord65.Click += new System.EventHandler(this.mnuFKRecord65_Click);
             // mnuDentalCareContract2008list
             this.mnuDentalCareContract2008list.Name = "mnuDentalCareContract2008list";
             this.mnuDentalCareContract2008list.Size = new System.Drawing.Size(248, 22);
             this.mnuDentalCareContract2008list.Text = "FK Abonnemang Skicka/Ta emot";
             this.mnuDentalCareContract2008list.Visible = false;
-            this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
             // mnuFKTVR2008List
             this.mnuFKTVR2008List.Name = "mnuFKTVR2008List";
             this.mnuFKTVR2008List.Size = new System.Drawing.Size(248, 22);
             this.mnuFKTVR2008List.Text = "FK Skicka/Ta emot";
             this.mnuFKTVR2008List.Visible = false;
-            this.mnuFKTVR2008List.Click += new System.EventHandler(this.mnuFKTVR2008List_Click);
             // mnuDanmark
             this.mnuDanmark.Name = "mnuDanmark";
             this.mnuDanmark.Size = new System.Drawing.Size(248, 22);
@@ -882,12 +835,10 @@ namespace OPUS.Main
             this.menuPrint.Name = "menuPrint";
             this.menuPrint.Size = new System.Drawing.Size(44, 20);
             this.menuPrint.Text = "Print";
-            this.menuPrint.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // mnuPrescription
             this.mnuPrescription.Name = "mnuPrescription";
             this.mnuPrescription.Size = new System.Drawing.Size(215, 22);
             this.mnuPrescription.Text = "Prescription";
-            this.mnuPrescription.Click += new System.EventHandler(this.mnuPrescription_Click);
             // mnuE_prescription
             this.mnuE_prescription.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuCreateEprescription,
@@ -904,30 +855,25 @@ namespace OPUS.Main
             this.mnuCreateEprescription.Name = "mnuCreateEprescription";
             this.mnuCreateEprescription.Size = new System.Drawing.Size(138, 22);
             this.mnuCreateEprescription.Text = "Print new";
-            this.mnuCreateEprescription.Click += new System.EventHandler(this.mnuCreateEprescription_Click);
             // mnuViewEPrescriptionHistory
             this.mnuViewEPrescriptionHistory.Name = "mnuViewEPrescriptionHistory";
             this.mnuViewEPrescriptionHistory.Size = new System.Drawing.Size(138, 22);
             this.mnuViewEPrescriptionHistory.Text = "View history";
-            this.mnuViewEPrescriptionHistory.Click += new System.EventHandler(this.mnuViewEPrescriptionHistory_Click);
             // mnuEreceptNorwayStartPatient
             this.mnuEreceptNorwayStartPatient.Name = "mnuEreceptNorwayStartPatient";
             this.mnuEreceptNorwayStartPatient.Size = new System.Drawing.Size(138, 22);
             this.mnuEreceptNorwayStartPatient.Text = "Start Patient";
             this.mnuEreceptNorwayStartPatient.Visible = false;
-            this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // mnuEreceptNorwayStartInbox
             this.mnuEreceptNorwayStartInbox.Name = "mnuEreceptNorwayStartInbox";
             this.mnuEreceptNorwayStartInbox.Size = new System.Drawing.Size(138, 22);
             this.mnuEreceptNorwayStartInbox.Text = "Start Inbox";
             this.mnuEreceptNorwayStartInbox.Visible = false;
-            this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
             // mnuEreceptNorwayPresInUse
             this.mnuEreceptNorwayPresInUse.Name = "mnuEreceptNorwayPresInUse";
             this.mnuEreceptNorwayPresInUse.Size = new System.Drawing.Size(138, 22);
             this.mnuEreceptNorwayPresInUse.Text = "Pres. In Use";
             this.mnuEreceptNorwayPresInUse.Visible = false;
-            this.mnuEreceptNorwayPresInUse.Click += new System.EventHandler(this.mnuEreceptNorwayPresInUse_Click);
             // mnuEreceptNorwayStopPatient
             this.mnuEreceptNorwayStopPatient.Name = "mnuEreceptNorwayStopPatient";
             this.mnuEreceptNorwayStopPatient.Size = new System.Drawing.Size(138, 22);
@@ -939,7 +885,6 @@ namespace OPUS.Main
             this.mnuLakarIntASV6.Size = new System.Drawing.Size(215, 22);
             this.mnuLakarIntASV6.Text = "Läkarintyg A (SV 6)";
             this.mnuLakarIntASV6.Visible = false;
-            this.mnuLakarIntASV6.Click += new System.EventHandler(this.mnuLakarIntASV6_Click);
             // mnuExaminationForm
             this.mnuExaminationForm.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuExaminationFormSv3,
@@ -961,24 +906,20 @@ namespace OPUS.Main
             this.mnuCostEstimate.Name = "mnuCostEstimate";
             this.mnuCostEstimate.Size = new System.Drawing.Size(215, 22);
             this.mnuCostEstimate.Text = "Cost Estimate";
-            this.mnuCostEstimate.Click += new System.EventHandler(this.mnuCostEstimate_Click);
             // mnuDentalRecord2
             this.mnuDentalRecord2.Name = "mnuDentalRecord2";
             this.mnuDentalRecord2.Size = new System.Drawing.Size(215, 22);
             this.mnuDentalRecord2.Text = "Dental Record";
-            this.mnuDentalRecord2.Click += new System.EventHandler(this.mnuDentalRecord2_Click);
             // mnuInsuranceSettlement
             this.mnuInsuranceSettlement.Name = "mnuInsuranceSettlement";
             this.mnuInsuranceSettlement.Size = new System.Drawing.Size(215, 22);
             this.mnuInsuranceSettlement.Text = "Insurance Settlement";
             this.mnuInsuranceSettlement.Visible = false;
-            this.mnuInsuranceSettlement.Click += new System.EventHandler(this.mnuInsuranceSettlement_Click);
             // mnuPersDataActPrOut
             this.mnuPersDataActPrOut.Name = "mnuPersDataActPrOut";
             this.mnuPersDataActPrOut.Size = new System.Drawing.Size(215, 22);
             this.mnuPersDataActPrOut.Text = "Personal Data Act-printout";
             this.mnuPersDataActPrOut.Visible = false;
-            this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // mnuSocialSecurityClaim
             this.mnuSocialSecurityClaim.Name = "mnuSocialSecurityClaim";
             this.mnuSocialSecurityClaim.Size = new System.Drawing.Size(215, 22);

@@ -1,12 +1,9 @@
 using Microsoft.VisualBasic.CompilerServices;
 using Rallavik.BusinessLogic;
-using Opus.ComponentModel;
 using OPUS.General;
 using OPUS.Global;
-using OPUS.UI.AccessTool;
 using OPUS.UI.General;
 using OPUS.UI.Main;
-using OPUS.Users;
 using System;
 using System.Diagnostics;
 using System.Windows.Forms;

@@ -17,30 +17,13 @@ using OPUS.Original;
 using OPUS.UI.Dental;
 using OPUS.UI.Main;
 using OPUS.UI.DBManager;
-using OPUS.UI.DBTool;
 using OPUS.UI.Scheduler;
-using OPUS.DentalInfoIntegration.Server;
-using OpusSFMIntegration;
+using Rallavik.DentalInfoIntegration.Server;
 using Rallavik.SFM;
-using OPUS.Helfo;
-using OPUS.ERecept;
-using OPUS.Messaging;
-using OPUS.GalbemexLink;
-using OPUS.Preblock;
-using Opus.BookingModels;
-using OPUS.TableBackup;
-using OPUS.AppConfig;
-using OPUS.Backup;
+using Rallavik.ERecept;
 using Rallavik.KRR;
-using Opus.VemiscoApi;
 
-using OPUS.SimplifiedRestorationsMaterialTracking;
-using OPUS.TreatmentRegister;
 
-using Opus.Core.E_Prescription.NorwayEreceptLibrary;
-using Opus.Core.Entities.E_Prescription.NorwayEreceptLibrary;
-using Opus.Core.DTOs;
-using Opus.XpectaApi;
 
 namespace OPUS.Main
 {

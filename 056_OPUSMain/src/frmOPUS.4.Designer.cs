@@ -10,7 +10,6 @@ namespace OPUS.Main
             this._cmdCash.Size = new System.Drawing.Size(50, 24);
             this._cmdCash.TabIndex = 37;
             this._cmdCash.Text = "Cash";
-            this._cmdCash.Click += new System.EventHandler(this._cmdCash_Click);
             // 
             // _cmdInvoice
             // 
@@ -28,7 +27,6 @@ namespace OPUS.Main
             this._cmdInvoice.Size = new System.Drawing.Size(50, 24);
             this._cmdInvoice.TabIndex = 27;
             this._cmdInvoice.Text = "Invoice";
-            this._cmdInvoice.Click += new System.EventHandler(this._cmdInvoice_Click);
             // 
             // _cmdEconomy
             // 
@@ -46,8 +44,6 @@ namespace OPUS.Main
             this._cmdEconomy.Size = new System.Drawing.Size(50, 24);
             this._cmdEconomy.TabIndex = 32;
             this._cmdEconomy.Text = "Economy";
-            this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
-            this._cmdEconomy.Click += new System.EventHandler(this._cmdEconomy_Click);
             // 
             // _cmdPayment
             // 
@@ -65,7 +61,6 @@ namespace OPUS.Main
             this._cmdPayment.Size = new System.Drawing.Size(50, 24);
             this._cmdPayment.TabIndex = 33;
             this._cmdPayment.Text = "Payment";
-            this._cmdPayment.Click += new System.EventHandler(this._cmdPayment_Click);
             // 
             // tableLayoutPanel1
             // 
@@ -155,7 +150,6 @@ namespace OPUS.Main
             this._cmdCard.TabIndex = 39;
             this._cmdCard.Text = "Card";
             this._cmdCard.UseVisualStyleBackColor = false;
-            this._cmdCard.Click += new System.EventHandler(this._cmdCard_Click);
             // 
             // _cmdALVENIAStatus
             // 
@@ -175,7 +169,6 @@ namespace OPUS.Main
             this._cmdALVENIAStatus.Text = "Status";
             this._cmdALVENIAStatus.UseVisualStyleBackColor = false;
             this._cmdALVENIAStatus.Visible = false;
-            this._cmdALVENIAStatus.Click += new System.EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
             // 
             // _cmdALVENIASearch
             // 
@@ -195,7 +188,6 @@ namespace OPUS.Main
             this._cmdALVENIASearch.Text = "Search";
             this._cmdALVENIASearch.UseVisualStyleBackColor = false;
             this._cmdALVENIASearch.Visible = false;
-            this._cmdALVENIASearch.Click += new System.EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
             // 
             // _cmdSFMNotifications
             // 
@@ -215,7 +207,6 @@ namespace OPUS.Main
             this._cmdSFMNotifications.Text = "SFM Inbox";
             this._cmdSFMNotifications.UseVisualStyleBackColor = false;
             this._cmdSFMNotifications.Visible = false;
-            this._cmdSFMNotifications.Click += new System.EventHandler(this._cmdSFMNotifications_Click);
             // 
             // _cmdFMNotifications
             // 
@@ -235,7 +226,6 @@ namespace OPUS.Main
             this._cmdFMNotifications.Text = "FM Inbox";
             this._cmdFMNotifications.UseVisualStyleBackColor = false;
             this._cmdFMNotifications.Visible = false;
-            this._cmdFMNotifications.Click += new System.EventHandler(this._cmdFMNotifications_Click);
             // 
             // _cmdMessageCentral
             // 
@@ -379,7 +369,6 @@ namespace OPUS.Main
             this.cmdRestoreForm.Size = new System.Drawing.Size(18, 18);
             this.cmdRestoreForm.TabIndex = 0;
             this.cmdRestoreForm.UseVisualStyleBackColor = false;
-            this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // 
             // cmnuClose
             // 
@@ -403,14 +392,12 @@ namespace OPUS.Main
             this.restoreDownToolStripMenuItem.Name = "restoreDownToolStripMenuItem";
             this.restoreDownToolStripMenuItem.Size = new System.Drawing.Size(124, 22);
             this.restoreDownToolStripMenuItem.Text = "Restore";
-            this.restoreDownToolStripMenuItem.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // 
             // maximizeToolStripMenuItem
             // 
             this.maximizeToolStripMenuItem.Name = "maximizeToolStripMenuItem";
             this.maximizeToolStripMenuItem.Size = new System.Drawing.Size(124, 22);
             this.maximizeToolStripMenuItem.Text = "Maximize";
-            this.maximizeToolStripMenuItem.Click += new System.EventHandler(this.maximizeToolStripMenuItem_Click);
             // 
             // toolStrip1
             // 
@@ -586,11 +573,7 @@ namespace OPUS.Main
             this.MainMenuStrip = this.mainMenu1;
             this.Name = "frmOPUS";
             this.Text = "OPUS";
-            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmOPUS_FormClosing);
-            this.Load += new System.EventHandler(this.frmOPUS_Load);
             this.MdiChildActivate += new System.EventHandler(this.frmOpus_MdiChildActivate);
-            this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
-            this.KeyUp += new System.Windows.Forms.KeyEventHandler(this.frmOPUS_KeyUp);
             ((System.ComponentModel.ISupportInitialize)(this.errorProvider)).EndInit();
             this.mainMenu1.ResumeLayout(false);
             this.mainMenu1.PerformLayout();

@@ -24,7 +24,6 @@ namespace OPUS.Main
         OPUS.Global.OpusGlobal                                      _objGlobal;
         OPUS.BusinessLogic.Controllers.PayTerminalController        _payTerminalController;
         bool                                                        _loadingData;
-		OPUS.UI.Scheduler.UIScheduler								_objUIScheduler;
 		/// <summary>
 		/// The search flag and the start time below belong together. _startSearchTime is
 		/// DateTime.MinValue until it is first set, so reading it before a search has started gives
@@ -36,7 +35,6 @@ namespace OPUS.Main
 		/// This is a byte, so the digit count is held in the range 0 to 255.
 		/// </summary>
 		private byte												_empNoDigits;
-		private Service												_classicServiceObject;
 		
 		private int													_lockCount;
         /// <summary>

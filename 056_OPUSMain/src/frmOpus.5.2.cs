@@ -23,112 +23,16 @@ namespace OPUS.Main
     public sealed partial class frmOPUS : frmBase
     {
         //Meny and submeny events...
-        private void mnuSelectEmployee_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenEmployeeArchive();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuSelectPatient_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenSearch();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuSMSSetting_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenSMSSetting(false);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuSMSMultipleAppointments_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenSMSMultipleAppointments();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void OpenSMSMultipleAppointments()
-        {
-            Refresh();
-            var frm = new frmSMSMultipleAppointments();
-            frm.Show(this);
-        }
-
-        private void mnuSent_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenSMSSentList();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuEmailSent_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenEmailHistory(false);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuRecieved_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenSMSRecievedList();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
 
-        /// <summary>
-        /// Logged as a feature start before opening, so the timing includes the opening of the
-        /// appointment book.
-        /// </summary>
-        private void _cmdAppointments_Click(Object eventSender, EventArgs eventArgs)
-        {
-            PerformanceLogger.Instance.FeatureStarted("Appointments_FromButton", "_cmdAppointments_Click");
-            OpenAppointments();
-        }
 
-        private void mnuAppointments_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAppointments();
-        }
+
+
+
+
+
+
+
 
         private void mnuOpusDentalOnline_Click(System.Object eventSender, System.EventArgs eventArgs)
         {
@@ -166,28 +70,8 @@ namespace OPUS.Main
             }
         }
 
-        private void mnuPreblock_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            try
-            {
-                OpenPreblock();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
 
-        }
 
-        private void mnuGeneral_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSetupWorkstationGeneral();
-        }
-
-        private void mnuAccountingSoftw_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSetupWorkstationAccountingLink();
-        }
 
 
         /// <summary>
@@ -379,72 +263,7 @@ namespace OPUS.Main
             }
         }
 
-        /// <summary>
-        /// Undoes the fill-style maximize done by maximizeToolStripMenuItem_Click: restores border,
-        /// undocks, and puts back the location and size saved in OpusFormTag.
-        /// </summary>
-        private void RestoreDown_ToolStripMenuItem_Click(System.Object sender, System.EventArgs e)
-        {
-            Form frm = null;
-            if (sender.GetType() == typeof(ToolStripMenuItem)) {
-                var menuStrip = (ContextMenuStrip)((ToolStripMenuItem)sender).GetCurrentParent();
-                if ((menuStrip.SourceControl as RadioButton) != null) {
-                    frm = (Form)((RadioButton)menuStrip.SourceControl).Tag;
-                }
-            }
-            else if (sender is Button) {
-                frm = this.ActiveForm;
-            }
-
-            if (frm != null) {
-                frm.SuspendLayout();
-                frm.FormBorderStyle = FormBorderStyle.Sizable;
-                frm.Dock = DockStyle.None;
-                frm.WindowState = FormWindowState.Normal;
-                if (frm.Tag is OpusFormTag) {
-                    frm.Location = ((OpusFormTag)frm.Tag).RestoreLocation;
-                    var s = ((OpusFormTag)frm.Tag).RestoreSize;
-                    // An empty RestoreSize means no size was saved, so the current size is kept
-                    // rather than collapsing the form to 0x0.
-                    if (!s.IsEmpty) {
-                        frm.Size = ((OpusFormTag)frm.Tag).RestoreSize;
-                    }
-                }
-
-                frm.ResumeLayout();
-                frm.BringToFront();
-                frm.Select();
-            }
-        }
         
-        /// <summary>
-        /// Maximizes by docking to fill with no border instead of FormWindowState.Maximized. The
-        /// current bounds are saved in OpusFormTag first so restore can return to them; a form
-        /// whose Tag is not OpusFormTag still fills but cannot be restored to its old bounds.
-        /// </summary>
-        private void maximizeToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            if (sender.GetType() == typeof(ToolStripMenuItem)) {
-                ContextMenuStrip menu = (ContextMenuStrip)((ToolStripMenuItem)sender).GetCurrentParent();
-                if (menu.SourceControl.GetType() == typeof(RadioButton)) {
-                    Form frm = (Form)((RadioButton)menu.SourceControl).Tag;
-                    if (frm.Tag is OpusFormTag) {
-                        OpusFormTag tag = (OpusFormTag)frm.Tag;
-                        tag.RestoreLocation = frm.Location;
-                        tag.RestoreSize = frm.Size;
-                        // Reassigning Tag keeps the saved bounds even if OpusFormTag is a value
-                        // type, where changes to the cast copy would otherwise be lost.
-                        frm.Tag = tag;
-                    }
-
-                    frm.FormBorderStyle = FormBorderStyle.None;
-                    frm.WindowState = FormWindowState.Normal;
-                    frm.Dock = DockStyle.Fill;
-                    frm.BringToFront();
-                    frm.Select();
-                }
-            }
-        }
 
         /// <summary>
         /// Maps the window's real Maximized/Normal state onto the same borderless fill-docking used
@@ -488,71 +307,13 @@ namespace OPUS.Main
             }
         }
         
-        private void mnuAutomaticRecall_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenArchiveList(true, false);
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
 
 
-        private void mnuOptAppointmentBook_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenSchedulerSetting();
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
 
-        private void mnuWordProcessor_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenWordProcessor();
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
 
-        private void mnuAccountingSoftware_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenAccountingSoftware();
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
 
-        private void mnuPatient_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                // Delete runs only when a customer is selected; the check handles the no-selection
-                // case itself.
-                if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Customer)) {
-                    DeletePatient();
-                }
-            }
-            catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
 
-        private void mnuDigitalImaging_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenImagingSoftware();
-            }
-            catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
 
-        private void _cmdEconomy_Click(System.Object sender, EventArgs e)
-        {
-            OpenWordProcessor();
-        }
 
         private void frmOpus_MdiChildActivate(System.Object sender, System.EventArgs e)
         {
@@ -604,228 +365,32 @@ namespace OPUS.Main
         {
         }
 
-        private void cmdNBNote_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenPatientNotepad();
-        }
-
-        private void mnuRefEpi_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenListEpikris();
-        }
-
-        private void mnuNewPrint_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenPrintRecallCards();
-        }
 
 
-        private void mnuEmptyHealthDeclaration_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            OpenEmptyHealth();
-        }
-        private void mnuBatchPrint_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            OpenGetBatchBookings();
-        }
-        private void materialsBondingLinerToolStripMenuItem_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            OpenMaterials(false);
-        }
 
 
-        private void mnuReadFile_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile();
-        }
 
-        private void mnuShowReports_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReports();
-        }
 
-        private void mnuCredicare_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.Credicare);
-        }
+
+
        
-        private void mnuSveaFinans_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.SveaFinans);
-        }
 
-        private void mnuPayzmart_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.PayZmart);
-        }
 
-        private void mnuPayEx_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.PayEx);
-        }
 
-        private void mnuRivr_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.Rivr);
-        }
 
-        private void mnuPaymentTerminal_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSetupWorkstationPaymentTerminal();
-        }
 
-        private void mnuDentiGroup1_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenToolsExportDentiGroup();
-        }
-        private void mnuDentiGroup2_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenToolsDentiGroup();
-        }
-        private void mnuBackupDatabase_Click(System.Object sender, System.EventArgs e)
-        {
-            BackupDatabase();
-        }
-        private void mnuRestoreDatabase_Click(System.Object sender, System.EventArgs e)
-        {
-            RestoreDatabase();
-        }
         private void mnuDatabaseConnections_Click(System.Object eventSender, System.EventArgs eventArgs)
         {
             OpenDatabaseConnections();
         }
-        private void mnuHourlyRates_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSetupAllHourlyRates();
-        }
-        private void mnuArrivalRegister_Click(object sender, EventArgs e)
-        {
-            OpenArrivalRegister(sender, e, 0);
-        }
-        private void mnuArrivalRegister2_Click(object sender, EventArgs e)
-        {
-            OpenArrivalRegister(sender, e, 1);
-        }
-        private void mnuAbsenteeCanceled_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenWaitingListStatistics(false);
-        }
-        private void mnuServiceFunctions_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenServiceFunctions();
-        }
-
-        private void mnuAppointmentBookTexts_Click(object sender, EventArgs e)
-        {
-            OpenAppointmentBookTexts();
-        }
-        private void OpenAppointmentBookTexts()
-        {
-            try
-            {
-                var frmBookignText = new frmPreDefBookingText();
-                frmBookignText.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }            
-        }
-        private void mnuPredefinedBookings_Click(object sender, EventArgs e)
-        {
-            OpenPredefinedBookings();
-        }
-
-        private void OpenPredefinedBookings()
-        {
-            try
-            {
-                // After the booking model dialog, the appointment view is refreshed so that any
-                // model changes appear at once.
-                ObjUIScheduler.OpenBookingModel(this);
-                ObjUIScheduler.RefreshAppointments(null);
-            }
-            catch (Exception ex)
-            {                
-                HandleError(ex);
-            }
-        }
-
-        /// <summary>
-        /// The chosen culture is passed by ref and replaced by the dialog. The setting is saved
-        /// only when it differs from the stored one, so the choice persists across restarts. The
-        /// live UI is rebuilt only when it differs from the current thread culture.
-        /// </summary>
-        private void mnuChangeLanguage_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                var currentLanguage = CultureInfo.CurrentUICulture;
-                var frmLanguage = new frmChangeLanguage();
-                var result = frmLanguage.ShowDialog(this, ref currentLanguage);
-                if (result == DialogResult.OK)
-                {
-                    if (currentLanguage.IetfLanguageTag != Properties.Settings.Default.UICulture)
-                    {
-                        Properties.Settings.Default.UICulture = currentLanguage.IetfLanguageTag;
-                        Properties.Settings.Default.Save();
-                    }
-                    if (currentLanguage.IetfLanguageTag != CultureInfo.CurrentUICulture.IetfLanguageTag)
-                    {
-                        // Only the UI thread's culture changes; Translate and the refresh calls
-                        // that follow must run after it so they pick up strings in the new
-                        // language.
-                        Thread.CurrentThread.CurrentUICulture = currentLanguage;
-                        Translate();
-                        UpdateTranslations();
-                        FillBusinessSelector();
-                        RefreshActiveUserData();
-                        RefreshActiveOfficeData();
-                        RefreshActiveCustomerData(false, false);
-                        RefreshCustomerMenu();
-                    }
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuPlannerEmployee_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenPlannerEmployee();
-        }
-
-        /// <summary>
-        /// After opening the record for printing, the open Journal form is found by type and
-        /// printed; if no Journal is open, nothing prints.
-        /// </summary>
-        private void mnuDentalRecord2_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenDentalRecord(true, ElderixJournalFunction.OpenJournalForPrint, -1, Guid.Empty, -1);
-            Journal frm = (Journal)GetOpenedForm(typeof(Journal));
-            if (frm != null) {
-                frm.PrintJournal();
-            }
-        }
-
-        private void mnuInsuranceSettlement_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenInsurenceSettlementList();
 
 
-        }
 
-        private void mnuOpusEconomy_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenOpusEconomy(false);
-        }
 
-        private void mnuAnnouncement_Click(object sender, EventArgs e)
-        {
-            OpenAnnouncement(sender, new OpusAnnouncementEventArgs(AnnouncementType.Manual));
-        }
+
+
+
+
 
         /// <summary>
         /// Title format: optional test prefix, app name, company name in angle brackets when a
@@ -901,6 +466,33 @@ namespace OPUS.Main
             }
         }
 
+
+
+
+
+
+
+
+
+
+
+
+
+
+        private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            try
+            {
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+
+
+
         private void SetOfficeFooter()
         {
             try {
@@ -921,243 +513,6 @@ namespace OPUS.Main
             catch (Exception) {
 
             }
-        }
-
-        private void mnuSMSInfo_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSmsInformation();
-        }
-
-        private void OpenSmsInformation()
-        {
-            try
-            {
-                var frmInfo = new frmSMSInfo();
-                frmInfo.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuSendSMS1_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-            	// Repaint the main window first so the menu area is not left undrawn behind the
-            	// dialog that follows.
-            	Refresh();
-                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
-                {
-                    SendPatientSMS(true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuSendSMS2_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-            	Refresh();
-                SendGeneralSMS(true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuPersDataActPrOut_Click(System.Object sender, System.EventArgs e)
-        {
-            PrintPersonalDataActPrintOut();
-        }
-
-        private void PrintPersonalDataActPrintOut()
-        {
-            try {
-                Refresh();
-                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
-                {
-                    PrintPersonalData(_objGlobal.ActiveCustomer.ActorID);
-                }
-            }
-            catch (Exception ex)
-            {
-            	HandleError(ex);
-            }
-        }
-
-        /// <summary>
-        /// Prints each section in turn. An exception in any step stops the remaining printouts and
-        /// is reported once. The perio printout receives patientID -1 rather than actorID.
-        /// </summary>
-        private void PrintPersonalData(int actorID)
-        {
-            Refresh();
-            int patientID = -1;
-            bool showTeeth = true;
-            bool dialogPeriod = false;
-            object reg = null;
-
-            try {
-                modPrintOuts.PrintPatientInfo();
-                ObjUIScheduler.PrintAppointmentsByPatientID(actorID);
-                modPrintOuts.PrintJourn();
-                new UIDental().PrintHealthHistoryByPatientID(actorID);
-                modPrintOuts.PrintTechnicalScheme();
-                modPrintOuts.PrintTraumaScheme();
-                modPrintOuts.PrintReferrals();
-                modPrintOuts.PrintEpicrisis();
-                modPerio.PrintParod(patientID, showTeeth, dialogPeriod, reg);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        /// <summary>
-        /// A single SMS is built for the active patient and edited in frmSMS. The list is saved
-        /// only on OK, and each entry in smsList is written, since the dialog works on that list.
-        /// When checkSMSService is true, the send returns silently if the SMS service is not usable
-        /// for the active business.
-        /// </summary>
-        private void SendPatientSMS(bool checkSMSService)
-        {
-            var uiSms = new SMS();
-            if (checkSMSService)
-            {
-                if (!uiSms.IsServiceStateOK(_objGlobal.ActiveBusiness.ActorID, true))
-                {
-                    return;
-                }
-            }
-            ArrayList smsList = new ArrayList(1);
-            // Booking ID -1 is passed to obtain a DataSet for the new rows, which UpdateSMS later
-            // writes into.
-            DataSet dsSMS = uiSms.GetSMSByBookingID(-1);
-            DateTime Time = System.DateTime.Now;
-            DataSMS objSMS = uiSms.SetupSMS(SMS_Type._NONE, _objGlobal.ActiveCustomer.ActorID, _objGlobal.ActiveEmployee.ActorID, _objGlobal.ActiveBusiness.ActorID, Time, Time, 0M, 0);
-            objSMS.SMSStatus = SMS_Status.Editing;
-            smsList.Add(objSMS);
-            var frmSms = new frmSMS(smsList, false);
-
-            if (frmSms.ShowDialog() == DialogResult.OK)
-            {
-                foreach (var sms in smsList)
-                {
-                    uiSms.UpdateSMS(dsSMS, (DataSMS)sms);
-                }
-            }
-        }
-
-        /// <summary>
-        /// Same flow as SendPatientSMS, but with no patient (actor 0), blank text and receivers,
-        /// and only the originally created object saved on OK.
-        /// </summary>
-        private void SendGeneralSMS(bool checkSMSService)
-        {
-            var uiSms = new SMS();
-            if (checkSMSService)
-            {
-                if (!uiSms.IsServiceStateOK(_objGlobal.ActiveBusiness.ActorID, true))
-                {
-                    return;
-                }
-            }
-            ArrayList smsList = new ArrayList(1);
-            DataSet dsSMS = uiSms.GetSMSByBookingID(-1);
-            DateTime Time = System.DateTime.Now;
-            DataSMS objSMS = uiSms.SetupSMS(SMS_Type._NONE, 0, _objGlobal.ActiveEmployee.ActorID, _objGlobal.ActiveBusiness.ActorID, Time, Time, 0M, 0);
-            objSMS.SMSText = "";
-            objSMS.SMSReceivers = "";
-            objSMS.SMSStatus = SMS_Status.Editing;
-            smsList.Add(objSMS);
-            var frmSms = new frmSMS(smsList);
-
-            if (frmSms.ShowDialog(this) == DialogResult.OK)
-            {
-                uiSms.UpdateSMS(dsSMS, objSMS);
-            }
-        }
-
-        private void mnuCostEstimate_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenDentalRecord(false, ElderixJournalFunction.OpenJournalForPrint, -1, Guid.Empty, -1);
-            UserMessage.ShowInformation(string.Format("{0}\n{1}\n{2}", Properties.Resources.frmOpus_msgOpenCostEstimate, Properties.Resources.frmOpus_msgOpenCostEstimate2, Properties.Resources.frmOpus_msgOpenCostEstimate3));
-        }
-
-        /// <summary>
-        /// Searches for the customer record with CustomerNo -32001 and makes it the active
-        /// customer, if it is not already, before opening its card. Each matching row repeats this
-        /// step; no match does nothing.
-        /// </summary>
-        private void mnuRegisterCardFK65_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpusGlobal objGlobal = OpusGlobal.Instance();
-                var dsCust = objGlobal.MainWebService.GetCustomerByCustomerNo(-32001);
-
-                foreach (DataRow resultRow in dsCust.Tables["Customer"].Rows) {
-                    if ((int)resultRow["CustomerNo"] == -32001) {
-                        int activeCustActorID = objGlobal.ActiveCustomer.ActorID;
-                        int resultActorID = (int)resultRow["ActorID"];
-                        if (resultActorID != activeCustActorID) {
-                            objGlobal.ChangeActiveCustomer(sender, ActorType.FK65ActorID, resultActorID, false, false, false, false);
-                        }
-
-                        OpenCustomerFormByID(objGlobal.ActiveCustomer.ActorID, objGlobal.ActiveCustomer.ActorType, true, true, -1, -1);
-                    }
-                }
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuEmailSettings_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            try {
-                frmEmailSettings frmEmail = new frmEmailSettings(_objGlobal.ActiveBusiness.ActorID);
-                frmEmail.ShowDialog(this);
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuInvoices_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenPrintInvoicesList();
-        }
-        private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                new UISeTVR2008().TandenCheckPatient();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        private void mnuInitialComp2008_Click(object sender, EventArgs e)
-        {
-            OpenInitialBalance(BalanceLoadType.ForTVR2008);
-        }
-
-        private void mnuFKTVR2008List_Click(object sender, EventArgs e)
-        {
-            OpenTVR2008List(new OpenTVR008ListEventArgs(false, "", false));
-        }
-
-        private void mnuDentalCareContract2008list_Click(object sender, EventArgs e)
-        {
-          OpenDentalCareContract2008List(sender, e);
         }
     }
 }

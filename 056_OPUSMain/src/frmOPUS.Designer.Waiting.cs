@@ -1,0 +1,469 @@
+// Designer statements that wire menu/button handlers which are not in the build yet (the handler is in a left-out
+// *.Waiting.cs piece, or was never written because the screen it opens is in a part that is not in the build).
+// Moved unchanged out of InitializeComponent/InitializeComponentPart2/Part4; each goes back to its place as its
+// handler joins. Grouped by the designer file and its line.
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS
+    {
+        // frmOPUS.2.Designer.cs
+        private void WaitingHandlers_frmOPUS_2_Designer_cs()
+        {
+            // line 923 (after the lines above were moved)
+            this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
+            // line 473
+            this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
+            // line 479
+            this.mnuSelectEmployee.Click += new System.EventHandler(this.mnuSelectEmployee_Click);
+            // line 491
+            this.mnuCloseOpenWindows.Click += new System.EventHandler(this.mnuCloseOpenWindows_Click);
+            // line 497
+            this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
+            // line 503
+            this.mnuRegCard.Click += new System.EventHandler(this.mnuRegCard_Click);
+            // line 509
+            this.mnuHealthDeclaration1.Click += new System.EventHandler(this.mnuHealthDeclaration1_Click);
+            // line 515
+            this.mnuDentalRecord1.Click += new System.EventHandler(this.mnuDentalRecord1_Click);
+            // line 521
+            this.mnuAppointmentBook1.Click += new System.EventHandler(this.mnuAppointmentBook1_Click);
+            // line 557
+            this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
+            // line 563
+            this.mnuNewCard.Click += new System.EventHandler(this.mnuNewCard_Click);
+            // line 569
+            this.mnuSelectPatient.Click += new System.EventHandler(this.mnuSelectPatient_Click);
+            // line 575
+            this.mnuToday.Click += new System.EventHandler(this.mnuToday_Click);
+            // line 611
+            this.menuAccounting.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
+            // line 617
+            this.mnuCashCardPayment.Click += new System.EventHandler(this.mnuCashCardPayment_Click);
+            // line 627
+            this.mnuCompletedTreatmentInvoicing.Click += new System.EventHandler(this._cmdInvoice_Click);
+            // line 632
+            this.mnuPlannedTreatmentInvoicing.Click += new System.EventHandler(this.mnuPlannedTreatmentInvoicing_Click);
+            // line 643
+            this.mnuInvoicePayment.Click += new System.EventHandler(this.mnuInvoicePayment_Click_1);
+            // line 657
+            this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
+            // line 662
+            this.mnuReadFile.Click += new System.EventHandler(this.mnuReadFile_Click);
+            // line 667
+            this.mnuShowReports.Click += new System.EventHandler(this.mnuShowReports_Click);
+            // line 673
+            this.mnuCredicare.Click += new System.EventHandler(this.mnuCredicare_Click);
+            // line 679
+            this.mnuSveaFinans.Click += new System.EventHandler(this.mnuSveaFinans_Click);
+            // line 685
+            this.mnuPayzmart.Click += new System.EventHandler(this.mnuPayzmart_Click);
+            // line 691
+            this.mnuPayEx.Click += new System.EventHandler(this.mnuPayEx_Click);
+            // line 697
+            this.mnuRivr.Click += new System.EventHandler(this.mnuRivr_Click);
+            // line 706
+            this.mnuTurnoverSurvey.Click += new System.EventHandler(this.mnuTurnoverSurvay_Click);
+            // line 712
+            this.mnuPaymentSurvey.Click += new System.EventHandler(this.mnuPaymentSurvey_Click);
+            // line 717
+            this.mnuPaymentSurvey2.Click += new System.EventHandler(this.mnuTurnoverSurvey2_Click);
+            // line 723
+            this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
+            // line 728
+            this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
+            // line 734
+            this.mnuOpusEconomy.Click += new System.EventHandler(this.mnuOpusEconomy_Click);
+            // line 740
+            this.mnuClaimFK_FK65Plus_Patient.Click += new System.EventHandler(this.mnuClaimFK_FK65Plus_Patient_Click);
+            // line 746
+            this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
+            // line 752
+            this.mnuReprintReconciliation.Click += new System.EventHandler(this.mnuReprintReconciliation_Click);
+            // line 760
+            this.mnuInitialBalance.Click += new System.EventHandler(this.menuInitialBalance_Click);
+            // line 765
+            this.mnuCalculator.Click += new System.EventHandler(this.mnuCalculator_Click);
+            // line 780
+            this.mnuInitialComp2008.Click += new System.EventHandler(this.mnuInitialComp2008_Click);
+            // line 786
+            this.mnuInitialComp2.Click += new System.EventHandler(this.mnuInitialComp2_Click);
+            // line 792
+            this.mnuInitialComp1.Click += new System.EventHandler(this.mnuInitialComp1_Click);
+            // line 798
+            this.mnuPartialInvoice.Click += new System.EventHandler(this.mnuPartialInvoice_Click);
+            // line 811
+            this.mnuTreatmentPeriodTVR2008.Click += new System.EventHandler(this.mnuTreatmentPeriodTVR2008_Click);
+            // line 817
+            this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
+            // line 823
+            this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
+            // line 835
+            this.mnuFKRecord.Click += new System.EventHandler(this.mnuFKRecord_Click);
+            // line 841
+            this.mnuFKRecord65.Click += new System.EventHandler(this.mnuFKRecord65_Click);
+            // line 847
+            this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
+            // line 853
+            this.mnuFKTVR2008List.Click += new System.EventHandler(this.mnuFKTVR2008List_Click);
+            // line 885
+            this.menuPrint.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
+            // line 890
+            this.mnuPrescription.Click += new System.EventHandler(this.mnuPrescription_Click);
+            // line 907
+            this.mnuCreateEprescription.Click += new System.EventHandler(this.mnuCreateEprescription_Click);
+            // line 912
+            this.mnuViewEPrescriptionHistory.Click += new System.EventHandler(this.mnuViewEPrescriptionHistory_Click);
+            // line 918
+            this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
+            // line 924
+            this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
+            // line 930
+            this.mnuEreceptNorwayPresInUse.Click += new System.EventHandler(this.mnuEreceptNorwayPresInUse_Click);
+            // line 942
+            this.mnuLakarIntASV6.Click += new System.EventHandler(this.mnuLakarIntASV6_Click);
+            // line 964
+            this.mnuCostEstimate.Click += new System.EventHandler(this.mnuCostEstimate_Click);
+            // line 969
+            this.mnuDentalRecord2.Click += new System.EventHandler(this.mnuDentalRecord2_Click);
+            // line 975
+            this.mnuInsuranceSettlement.Click += new System.EventHandler(this.mnuInsuranceSettlement_Click);
+        }
+
+        // frmOPUS.3.Designer.cs
+        private void WaitingHandlers_frmOPUS_3_Designer_cs()
+        {
+            // line 25
+            mnuStonadBidrag.Click += new System.EventHandler(mnuStonadBidrag_Click);
+            // line 32
+            mnuYrkesskade.Click += new System.EventHandler(mnuYrkesskade_Click);
+            // line 39
+            mnuSkjemaTandbhdl.Click += new System.EventHandler(mnuSkjemaTandbhdl_Click);
+            // line 46
+            mnuSkjemaTandbhdl08.Click += new System.EventHandler(mnuSkjemaTandbhdl08_Click);
+            // line 53
+            mnuSkjemaTandbhdl09.Click += new System.EventHandler(mnuSkjemaTandbhdl09_Click);
+            // line 60
+            mnuSkjemaTandbhdl13.Click += new System.EventHandler(mnuSkjemaTandbhdl13_Click);
+            // line 67
+            mnuSkjemaTandbhdl14.Click += new System.EventHandler(this.mnuSkjemaTandbhdl14_Click);
+            // line 74
+            mnuSkjemaTandbhdl15.Click += new System.EventHandler(mnuSkjemaTandbhdl15_Click);
+            // line 81
+            mnuSkjemaTandbhdl16.Click += new System.EventHandler(mnuSkjemaTandbhdl16_Click);
+            // line 88
+            mnuSkjemaTandbhdl17.Click += new System.EventHandler(mnuSkjemaTandbhdl17_Click);
+            // line 95
+            mnuSkjemaTandbhdl18.Click += new System.EventHandler(mnuSkjemaTandbhdl18_Click);
+            // line 102
+            mnuSkjemaTandbhdl19.Click += new System.EventHandler(mnuSkjemaTandbhdl19_Click);
+            // line 109
+            mnuSkjemaTandbhdl20.Click += new System.EventHandler(mnuSkjemaTandbhdl20_Click);
+            // line 116
+            mnuSkjemaTandbhdl21.Click += new System.EventHandler(mnuSkjemaTandbhdl21_Click);
+            // line 123
+            mnuSkjemaTandbhdl22.Click += new System.EventHandler(mnuSkjemaTandbhdl22_Click);
+            // line 130
+            mnuRegningTandbhl.Click += new System.EventHandler(mnuRegningTandbhl_Click);
+            // line 137
+            mnuRegningKjeveOrt.Click += new System.EventHandler(mnuRegningKjeveOrt_Click);
+            // line 144
+            mnuSamleregningTrygdekontor.Click += new System.EventHandler(mnuSamleregningTrygdekontor_Click);
+            // line 151
+            mnuSamleregningTrygdekontor08.Click += new System.EventHandler(mnuSamleregningTrygdekontor08_Click);
+            // line 158
+            mnuSamleregningTrygdekontor09.Click += new System.EventHandler(mnuSamleregningTrygdekontor09_Click);
+            // line 165
+            mnuSamleregningTrygdekontor13.Click += new System.EventHandler(mnuSamleregningTrygdekontor13_Click);
+            // line 172
+            mnuSamleregningTrygdekontor14.Click += new System.EventHandler(this.mnuSamleregningTrygdekontor14_Click);
+            // line 179
+            mnuSamleregningTrygdekontor15.Click += new System.EventHandler(mnuSamleregningTrygdekontor15_Click);
+            // line 186
+            mnuSamleregningTrygdekontor16.Click += new System.EventHandler(mnuSamleregningTrygdekontor16_Click);
+            // line 193
+            mnuSamleregningTrygdekontor17.Click += new System.EventHandler(mnuSamleregningTrygdekontor17_Click);
+            // line 200
+            mnuSamleregningTrygdekontor18.Click += new System.EventHandler(mnuSamleregningTrygdekontor18_Click);
+            // line 207
+            mnuSamleregningTrygdekontor19.Click += new System.EventHandler(mnuSamleregningTrygdekontor19_Click);
+            // line 214
+            mnuSamleregningTrygdekontor20.Click += new System.EventHandler(mnuSamleregningTrygdekontor20_Click);
+            // line 221
+            mnuSamleregningTrygdekontor21.Click += new System.EventHandler(mnuSamleregningTrygdekontor21_Click);
+            // line 228
+            mnuSamleregningTrygdekontor22.Click += new System.EventHandler(mnuSamleregningTrygdekontor22_Click);
+            // line 236
+            mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
+            // line 258
+            mnuNewPrint.Click += new System.EventHandler(mnuNewPrint_Click);
+            // line 265
+            mnuBatchPrint.Click += new System.EventHandler(mnuBatchPrint_Click);
+            // line 272
+            mnuEmptyHealthDeclaration.Click += new System.EventHandler(mnuEmptyHealthDeclaration_Click);
+            // line 281
+            this.mnuPrintoutLabels.Click += new System.EventHandler(this.menuPrintoutLabels_Click);
+            // line 295
+            this.mnuInvoices.Click += new System.EventHandler(this.mnuInvoices_Click);
+            // line 308
+            this.mnuPrintScreen.Click += new System.EventHandler(this.mnuPrintScreen_Click);
+            // line 339
+            this.mnuIcelandInjuryCertificate.Click += new System.EventHandler(this.mnuIcelandInjuryCertificate_Click);
+            // line 346
+            this.mnuIcelandChangeOfApprovedApplication.Click += new System.EventHandler(this.mnuIcelandChangeOfApprovedApplication_Click);
+            // line 353
+            this.mnuIcelandInquiriesToSjukra.Click += new System.EventHandler(this.mnuIcelandInquiriesToSjukra_Click);
+            // line 360
+            this.mnuIcelandConfirmationOfJawProsthesisSurgery.Click += new System.EventHandler(this.mnuIcelandConfirmationOfJawProsthesisSurgery_Click);
+            // line 367
+            this.mnuIcelandReimbursementOfDentalCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfDentalCosts_Click);
+            // line 374
+            this.mnuIcelandReimbursementOfOrthodonticCosts.Click += new System.EventHandler(this.mnuIcelandReimbursementOfOrthodonticCosts_Click);
+            // line 381
+            this.mnuIcelandParticipationInDentalCosts.Click += new System.EventHandler(this.mnuIcelandParticipationInDentalCosts_Click);
+            // line 388
+            this.mnuIcelandRegistrationInCustomerRegister.Click += new System.EventHandler(this.mnuIcelandRegistrationInCustomerRegister_Click);
+            // line 395
+            this.mnuIcelandAdditionalRegistrationInRegister.Click += new System.EventHandler(this.mnuIcelandAdditionalRegistrationInRegister_Click);
+            // line 402
+            this.mnuIcelandAgreementBetweenSjukraAndUser.Click += new System.EventHandler(this.mnuIcelandAgreementBetweenSjukraAndUser_Click);
+            // line 425
+            this.menuPatient.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
+            // line 439
+            this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
+            // line 448
+            this.mnuSendSMS1.Click += new System.EventHandler(this.mnuSendSMS1_Click);
+            // line 455
+            this.mnuAppointments.Click += new System.EventHandler(this.mnuAppointments_Click);
+            // line 462
+            this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
+            // line 469
+            this.mnuImpressionTrays.Click += new System.EventHandler(this.mnuImpressionTrays_Click);
+            // line 483
+            this.mnuNotes.Click += new System.EventHandler(this.mnuNotes_Click);
+            // line 490
+            this.mnuHealthDeclaration2.Click += new System.EventHandler(this.mnuHealthDeclaration2_Click);
+            // line 497
+            this.mnuDeletedPeriodonticsCharts.Click += new System.EventHandler(this.mnuDeletedPeriodonticsCharts_Click);
+            // line 505
+            this.mnuTextRecord.Click += new System.EventHandler(this.mnuTextRecord_Click);
+            // line 512
+            this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
+            // line 529
+            menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
+            // line 537
+            this.mnuArchiveList.Click += new System.EventHandler(this.mnuArchiveList_Click);
+            // line 551
+            mnuWatchListAll.Click += new System.EventHandler(this.mnuWatchListAll_Click);
+            // line 563
+            mnuAbsenteeAppmnts.Click += new System.EventHandler(this.mnuAbsenteeAppmnts_Click);
+            // line 570
+            mnuCancelledAppmnts.Click += new System.EventHandler(this.mnuCancelledAppmnts_Click);
+            // line 577
+            mnuWatchListWaitingList.Click += new System.EventHandler(this.mnuWatchListWaitingList_Click);
+            // line 584
+            mnuQCS.Click += new System.EventHandler(this.mnuQCS_Click);
+            // line 591
+            mnuPlannedTreatment.Click += new System.EventHandler(mnuPlannedTreatment_Click);
+            // line 605
+            mnuWaitingListStatistics.Click += new System.EventHandler(this.mnuAbsenteeCanceled_Click);
+            // line 617
+            mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
+            // line 624
+            mnuPatientStatistics.Click += new System.EventHandler(this.mnuPatientStatistics_Click);
+            // line 631
+            mnuPatientLoyalty.Click += new System.EventHandler(this.mnuPatientLoyalty_Click);
+            // line 639
+            mnuOralHealth.Click += new System.EventHandler(this.mnuOralHealth_Click);
+            // line 647
+            mnuSNOMED.Click += new System.EventHandler(this.mnuSNOMED_Click);
+            // line 654
+            this.mnuAppointmentStatistics.Click += new System.EventHandler(this.mnuAppointmentStatistics_Click);
+            // line 661
+            mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
+            // line 696
+            mnuSubscription.Click += new System.EventHandler(mnuSubscription_Click);
+            // line 704
+            mnuChildrensDentalCare.Click += new System.EventHandler(mnuChildrensDentalCare_Click);
+            // line 711
+            mnuRecieptsInvoices.Click += new System.EventHandler(mnuRecieptsInvoices_Click);
+            // line 718
+            mnuRefEpi.Click += new System.EventHandler(mnuRefEpi_Click);
+            // line 732
+            this.mnuActivityEventLog.Click += new System.EventHandler(this.mnuActivityEventLog_Click);
+            // line 739
+            this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
+            // line 753
+            this.mnuEmailSent.Click += new System.EventHandler(this.mnuEmailSent_Click);
+            // line 768
+            mnuSent.Click += new System.EventHandler(this.mnuSent_Click);
+            // line 775
+            mnuRecieved.Click += new System.EventHandler(this.mnuRecieved_Click);
+            // line 792
+            this.hELFOApplikasjonskvitteringerToolStripMenuItem.Click += new System.EventHandler(hELFOApplikasjonskvitteringerToolStripMenuItem_Click);
+            // line 801
+            this.mnuTannlegevakten.Click += new System.EventHandler(mnuTannlegevakten_Click);
+            // line 825
+            this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
+            // line 836
+            this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
+            // line 843
+            this.mnuAutomaticRecall.Click += new System.EventHandler(this.mnuAutomaticRecall_Click);
+            // line 851
+            this.mnuSendSMS2.Click += new System.EventHandler(this.mnuSendSMS2_Click);
+            // line 858
+            this.mnuWordProcessor.Click += new System.EventHandler(this.mnuWordProcessor_Click);
+            // line 866
+            this.mnuOpusMessenger.Click += new System.EventHandler(this.mnuOpusMessenger_Click);
+            // line 873
+            this.mnuAccountingSoftware.Click += new System.EventHandler(mnuAccountingSoftware_Click);
+            // line 887
+            this.mnuPatient.Click += new System.EventHandler(mnuPatient_Click);
+            // line 894
+            this.mnuDigitalImaging.Click += new System.EventHandler(mnuDigitalImaging_Click);
+            // line 902
+            this.mnuCtakt.Click += new System.EventHandler(mnuCtakt_Click);
+            // line 910
+            this.mnuDenTool.Click += new System.EventHandler(mnuDenTool_Click);
+            // line 918
+            this.mnuDentiGroup2.Click += new System.EventHandler(mnuDentiGroup2_Click);
+            // line 926
+            this.mnuAnnouncement.Click += new System.EventHandler(mnuAnnouncement_Click);
+            // line 940
+            this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
+            // line 949
+            this.mnuPopulationRegister.Click += new System.EventHandler(mnuPopulationRegister_Click);
+            // line 963
+            this.mnuPatientData2.Click += new System.EventHandler(mnuPatientData2_Click);
+            // line 971
+            this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
+            // line 985
+            this.mnuServiceFunctions.Click += new System.EventHandler(mnuServiceFunctions_Click);
+            // line 999
+            this.mnuUserManager.Click += new System.EventHandler(mnuUserManager_Click);
+            // line 1006
+            this.mnuUserGroupManager.Click += new System.EventHandler(mnuUserGroupManager_Click);
+            // line 1033
+            this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
+            // line 1040
+            this.mnuEditTemplates.Click += new System.EventHandler(mnuEditTemplates_Click);
+            // line 1047
+            this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
+            // line 1054
+            this.mnuPricelist.Click += new System.EventHandler(mnuPricelist_Click);
+            // line 1061
+            this.mnuListOfPriceLists.Click += new System.EventHandler(this.MenuListOfPriceLists_Click);
+            // line 1076
+            this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
+            // line 1083
+            this.mnuResources.Click += new System.EventHandler(mnuResources_Click);
+            // line 1090
+            this.mnuPreblock.Click += new System.EventHandler(mnuPreblock_Click);
+            // line 1097
+            this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
+            // line 1104
+            this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
+            // line 1111
+            this.recallSettingsToolStripMenuItem.Click += new System.EventHandler(recallSettingsToolStripMenuItem_Click);
+            // line 1125
+            this.mnuPreblockModelList.Click += new System.EventHandler(mnuPreblockModelList_Click);
+            // line 1132
+            this.mnuBookingCategory.Click += new System.EventHandler(mnuBookingCategory_Click);
+            // line 1147
+            this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
+            // line 1154
+            this.mnuHourlyRates.Click += new System.EventHandler(mnuHourlyRates_Click);
+            // line 1162
+            this.mnuSocialSecurityClaimRate.Click += new System.EventHandler(mnuSocialSecurityClaimRate_Click);
+            // line 1170
+            this.mnuDentalRecordSettings.Click += new System.EventHandler(mnuDentalRecordSettings_Click);
+            // line 1177
+            this.mnuPatientCategories.Click += new System.EventHandler(mnuPatientCategories_Click);
+            // line 1184
+            this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
+            // line 1191
+            this.mnuPatientMedicines.Click += new System.EventHandler(mnuPatientMedicines_Click);
+            // line 1198
+            this.mnuPrescriptionLists.Click += new System.EventHandler(mnuPrescriptionLists_Click);
+            // line 1205
+            this.mnuReportTexts.Click += new System.EventHandler(mnuReportTexts_Click);
+            // line 1213
+            this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
+            // line 1221
+            this.galbemexSamhandlingLinkToolStripMenuItem.Click += new System.EventHandler(this.galbemexSamhandlingLinkToolStripMenuItem_Click);
+            // line 1229
+            this.mnuSchools.Click += new System.EventHandler(mnuSchools_Click);
+            // line 1237
+            this.mnuRegisterCardFK.Click += new System.EventHandler(mnuRegisterCardFK_Click);
+            // line 1245
+            this.mnuRegisterCardFK65.Click += new System.EventHandler(mnuRegisterCardFK65_Click);
+            // line 1253
+            this.mnuActivityAuditing.Click += new System.EventHandler(mnuActivityAuditing_Click);
+            // line 1260
+            this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
+            // line 1274
+            this.mnuMaterials.Click += new System.EventHandler(this.materialsBondingLinerToolStripMenuItem_Click);
+            // line 1282
+            this.mnuDBManager.Click += new System.EventHandler(this.mnuDBManager_Click);
+            // line 1290
+            this.mnuLicense.Click += new System.EventHandler(mnuLicense_Click);
+            // line 1297
+            this.mnuExternalServicesDatabase.Click += new System.EventHandler(mnuExternalServicesDatabase_Click);
+            // line 1305
+            this.mnuArrivalRegister.Click += new System.EventHandler(mnuArrivalRegister_Click);
+            // line 1326
+            this.mnuAccessionNumber.Click += new System.EventHandler(mnuAccessionNumber_Click);
+            // line 1333
+            this.mnuRadiographicExamType.Click += new System.EventHandler(mnuRadiographicExamType_Click);
+            // line 1340
+            this.mnuRadiographicLocation.Click += new System.EventHandler(mnuRadiographicLocation_Click);
+            // line 1356
+            this.mnuSFMEnterprisePortal.Click += new System.EventHandler(this.mnuSFMEnterprisePortal_Click);
+            // line 1363
+            this.mnuSFMHealthcarePortal.Click += new System.EventHandler(this.mnuSFMHealthcarePortal_Click);
+            // line 1376
+            this.mnuSfmSync.Click += new System.EventHandler(this.mnuSfmSync_Click);
+            // line 1389
+            this.mnuSfmResetPin.Click += new System.EventHandler(this.mnuSfmResetPin_Click);
+        }
+
+        // frmOPUS.4.Designer.cs
+        private void WaitingHandlers_frmOPUS_4_Designer_cs()
+        {
+            // line 13
+            this._cmdCash.Click += new System.EventHandler(this._cmdCash_Click);
+            // line 31
+            this._cmdInvoice.Click += new System.EventHandler(this._cmdInvoice_Click);
+            // line 49
+            this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
+            // line 50
+            this._cmdEconomy.Click += new System.EventHandler(this._cmdEconomy_Click);
+            // line 68
+            this._cmdPayment.Click += new System.EventHandler(this._cmdPayment_Click);
+            // line 158
+            this._cmdCard.Click += new System.EventHandler(this._cmdCard_Click);
+            // line 178
+            this._cmdALVENIAStatus.Click += new System.EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
+            // line 198
+            this._cmdALVENIASearch.Click += new System.EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
+            // line 218
+            this._cmdSFMNotifications.Click += new System.EventHandler(this._cmdSFMNotifications_Click);
+            // line 238
+            this._cmdFMNotifications.Click += new System.EventHandler(this._cmdFMNotifications_Click);
+            // line 382
+            this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
+            // line 406
+            this.restoreDownToolStripMenuItem.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
+            // line 413
+            this.maximizeToolStripMenuItem.Click += new System.EventHandler(this.maximizeToolStripMenuItem_Click);
+            // line 589
+            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmOPUS_FormClosing);
+            // line 590
+            this.Load += new System.EventHandler(this.frmOPUS_Load);
+            // line 592
+            this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
+            // line 593
+            this.KeyUp += new System.Windows.Forms.KeyEventHandler(this.frmOPUS_KeyUp);
+        }
+
+    }
+}

@@ -1,0 +1,259 @@
+// Members of frmOPUS that the files call but that stand nowhere in the first commit, written from their callers:
+// the constructor, InitializeComponentPart3 (the menus and controls that InitializeComponent creates but no designer
+// piece sets up), the status texts Translate sets, UpdateDynamicPermissions, and the command-line switches.
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+using OPUS.Global;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS
+    {
+        // Status texts set by Translate (frmOPUS.3.2.cs) and read by the status fields (SetOfficeFooter ...).
+        private string _resAll;
+        private string _resNone;
+        private string _resOffice;
+        private string _resUser;
+        private string _resNSBInformation;
+
+        /// <summary>
+        /// The main window: builds the menus, registers itself as the application's main form, attaches its handlers to
+        /// the OpusGlobal events and delegates they are named for, and sets permissions and texts.
+        /// </summary>
+        /// <param name="args">The program's command line (see ReadCommandLine).</param>
+        public frmOPUS(string[] args)
+        {
+            InitializeComponent();
+
+            _objGlobal = OpusGlobal.Instance();
+            _objGlobal.App.MainForm = this;
+
+            ReadCommandLine(args);
+
+            _objGlobal.ActiveComputerRefreshed += OpusGlobal_ActiveComputerRefreshed;
+            _objGlobal.ActiveEnterpriseRefreshed += OpusGlobal_ActiveEnterpriseRefreshed;
+            _objGlobal.ActiveRoomRefreshed += OpusGlobal_ActiveRoomRefreshed;
+            _objGlobal.ActiveTeamChanged += OpusGlobal_ActiveTeamChanged;
+            _objGlobal.ActiveTeamRefreshed += OpusGlobal_ActiveTeamRefreshed;
+            _objGlobal.CustomerHasInvoiceRefreshed += OpusGlobal_CustomerHasInvoiceRefreshed;
+            _objGlobal.EnterprisesRefreshed += OpusGlobal_EnterprisesRefreshed;
+            _objGlobal.FKCheckPatient += OpusGlobal_FKCheckPatient;
+            _objGlobal.OKToChangeActiveEmployee += OpusGlobal_OKToChangeActiveEmployee;
+            _objGlobal.OKToChangeActiveCustomer += OpusGlobal_OkToChangeActiveCustomer;
+            _objGlobal.OfficesRefreshed += OpusGlobal_OfficesRefreshed;
+            _objGlobal.PatientAppointmentsRefreshed += OpusGlobal_PatientAppointmentsRefreshed;
+            _objGlobal.PatientBWDateRefreshed += OpusGlobal_PatientBWDateRefreshed;
+            _objGlobal.PatientExaminationDateRefreshed += OpusGlobal_PatientExaminationDateRefreshed;
+            _objGlobal.PatientOPGDateRefreshed += OpusGlobal_PatientOPGDateRefreshed;
+            _objGlobal.PatientXRayDateRefreshed += OpusGlobal_PatientXRayDateRefreshed;
+            _objGlobal.TeamsRefreshed += OpusGlobal_TeamsRefreshed;
+            _objGlobal.DelCheckNecessaryFKParameters = OpusGlobal_CheckNecessaryFKParameters;
+            _objGlobal.DelOpenCertificate = OpusGlobal_OpenCertificate;
+            _objGlobal.DelOpenCertificateList = OpusGlobal_OpenCertificateList;
+            _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
+            _objGlobal.DelOpenSeTVR2008Conditions = OpusGlobal_OpenSeTVR2008Conditions;
+            _objGlobal.UserMessage_ShowError = OpusGlobal_UserMessage_ShowError;
+            _objGlobal.UserMessage_ShowInformation = OpusGlobal_UserMessage_ShowInformation;
+            _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
+
+            SetPermissions();
+            Translate();
+        }
+
+        /// <summary>
+        /// Reads the switches of the command line: "/SieExportScheduled" (a scheduled SIE export run) sets
+        /// IsSieExportScheduled, "/ElderixCommandFromV8Allowed" (commands from the V8 economy program) sets
+        /// ElderixCommnandFromV8Allowed. A switch may start with '/' or '-'; case is ignored.
+        /// </summary>
+        private void ReadCommandLine(string[] args)
+        {
+            if (args == null) return;
+            foreach (string arg in args)
+            {
+                string name = arg.TrimStart('/', '-');
+                if (string.Equals(name, "SieExportScheduled", StringComparison.OrdinalIgnoreCase))
+                    IsSieExportScheduled = true;
+                else if (string.Equals(name, "ElderixCommandFromV8Allowed", StringComparison.OrdinalIgnoreCase))
+                    ElderixCommnandFromV8Allowed = true;
+            }
+        }
+
+        /// <summary>
+        /// Sets the permissions of the menu items that change with the active business (called by SetPermissions and
+        /// when the active business changes): the permission provider applies the active user's rights again.
+        /// </summary>
+        private void UpdateDynamicPermissions()
+        {
+            permissionProvider.ApplyPermissions();
+        }
+
+        /// <summary>
+        /// The menus and controls that InitializeComponent creates and adds to the main menu but that no designer piece
+        /// sets up: the options menus of the active provider, this workstation, the active office and enterprise,
+        /// ALVENIA, Window, Internal, Help, OpusWeb and SFM, and the note buttons of the patient bar.
+        /// </summary>
+        private void InitializeComponentPart3()
+        {
+            // menuOptActiveEmployee
+            this.menuOptActiveEmployeeAppointmentbook.DropDownItems.AddRange(new ToolStripItem[] {
+            this.mnuPlannerOwn, this.mnuPlannerEmployee, this.mnuSchema, this.mnuRecallSettingsToolStripMenuItem });
+            SetUp(this.menuOptActiveEmployeeAppointmentbook, "menuOptActiveEmployeeAppointmentbook", "Appointment book");
+            SetUp(this.mnuPlannerOwn, "mnuPlannerOwn", "Planner");
+            SetUp(this.mnuPlannerEmployee, "mnuPlannerEmployee", "Planner - provider");
+            SetUp(this.mnuSchema, "mnuSchema", "Schema");
+            SetUp(this.mnuRecallSettingsToolStripMenuItem, "mnuRecallSettingsToolStripMenuItem", "Recall settings");
+            this.menuOptActiveEmployee.DropDownItems.AddRange(new ToolStripItem[] {
+            this.mnuActiveProvInfo, this.menuOptActiveEmployeeAppointmentbook, this.mnuDentalRecordSetup, this.mnuPreDefDentalContract,
+            this.mnuPrescriptionListsOwn, this.mnuPrintoutTextsPerBusiness, this.mnuSMSInfo, this.mnuSMSSetting, this.mnuSMSMultipleAppointments,
+            this.mnuPaymentTerms, this.mnuArchiveSetup, this.mnuStatus2, this.mnuEmployeePassword, this.mnuAccountingSoftware1,
+            this.mnuEmailSettings, this.mnuExternalServicesThisProvider, this.mnuArrivalRegister2 });
+            SetUp(this.menuOptActiveEmployee, "menuOptActiveEmployee", "Options - Active provider");
+            SetUp(this.mnuActiveProvInfo, "mnuActiveProvInfo", "Provider info");
+            SetUp(this.mnuDentalRecordSetup, "mnuDentalRecordSetup", "Dental record");
+            SetUp(this.mnuPreDefDentalContract, "mnuPreDefDentalContract", "Predefined dental contracts");
+            this.mnuPreDefDentalContract.Click += new EventHandler(this.mnuPreDefDentalContract_Click);
+            SetUp(this.mnuPrescriptionListsOwn, "mnuPrescriptionListsOwn", "Prescription lists");
+            SetUp(this.mnuPrintoutTextsPerBusiness, "mnuPrintoutTextsPerBusiness", "Printout texts");
+            SetUp(this.mnuSMSInfo, "mnuSMSInfo", "SMS information");
+            SetUp(this.mnuSMSSetting, "mnuSMSSetting", "SMS settings");
+            SetUp(this.mnuSMSMultipleAppointments, "mnuSMSMultipleAppointments", "SMS for multiple appointments");
+            SetUp(this.mnuPaymentTerms, "mnuPaymentTerms", "Payment terms");
+            SetUp(this.mnuArchiveSetup, "mnuArchiveSetup", "Archive");
+            SetUp(this.mnuStatus2, "mnuStatus2", "Status");
+            SetUp(this.mnuEmployeePassword, "mnuEmployeePassword", "Password");
+            this.mnuEmployeePassword.Click += new EventHandler(this.mnuEmployeePassword_Click);
+            SetUp(this.mnuAccountingSoftware1, "mnuAccountingSoftware1", "Accounting software");
+            SetUp(this.mnuEmailSettings, "mnuEmailSettings", "E-mail settings");
+            SetUp(this.mnuExternalServicesThisProvider, "mnuExternalServicesThisProvider", "External services");
+            SetUp(this.mnuArrivalRegister2, "mnuArrivalRegister2", "Arrival register");
+
+            // menuThisWorkstation
+            this.menuThisWorkstation.DropDownItems.AddRange(new ToolStripItem[] {
+            this.mnuGeneral, this.mnuOptAppointmentBook, this.mnuDigtalImgSoftw, this.mnuAccountingSoftw, this.mnuPaymentTerminal,
+            this.mnuSignatureDevice, this.mnuPrinterSetup, this.mnuChangeLanguage, this.mnuGradientGUI });
+            SetUp(this.menuThisWorkstation, "menuThisWorkstation", "Options - This workstation");
+            SetUp(this.mnuGeneral, "mnuGeneral", "General");
+            SetUp(this.mnuOptAppointmentBook, "mnuOptAppointmentBook", "Appointment book");
+            SetUp(this.mnuDigtalImgSoftw, "mnuDigtalImgSoftw", "Digital imaging software");
+            SetUp(this.mnuAccountingSoftw, "mnuAccountingSoftw", "Accounting software");
+            SetUp(this.mnuPaymentTerminal, "mnuPaymentTerminal", "Payment terminal");
+            SetUp(this.mnuSignatureDevice, "mnuSignatureDevice", "Signature device");
+            SetUp(this.mnuPrinterSetup, "mnuPrinterSetup", "Printer setup");
+            this.mnuPrinterSetup.Click += new EventHandler(this.mnuPrinterSetup_Click);
+            SetUp(this.mnuChangeLanguage, "mnuChangeLanguage", "Language");
+            SetUp(this.mnuGradientGUI, "mnuGradientGUI", "Gradient");
+
+            // menuOptActiveOffice
+            this.menuOptActiveOffice.DropDownItems.AddRange(new ToolStripItem[] { this.mnuActiveOrgInfo, this.mnuOfficeManager });
+            SetUp(this.menuOptActiveOffice, "menuOptActiveOffice", "Options - Active office");
+            SetUp(this.mnuActiveOrgInfo, "mnuActiveOrgInfo", "Office info");
+            SetUp(this.mnuOfficeManager, "mnuOfficeManager", "Offices");
+
+            // menuOptActiveEnterprise
+            this.menuPassword.DropDownItems.AddRange(new ToolStripItem[] {
+            this.mnuGlbBusinessPassword1, this.mnuGlbBusinessPassword3, this.mnuGlbBusinessPassword4 });
+            SetUp(this.menuPassword, "menuPassword", "Password");
+            SetUp(this.mnuGlbBusinessPassword1, "mnuGlbBusinessPassword1", "Password 1");
+            this.mnuGlbBusinessPassword1.Click += new EventHandler(this.mnuGlbBusinessPassword1_Click);
+            SetUp(this.mnuGlbBusinessPassword3, "mnuGlbBusinessPassword3", "Password 3");
+            this.mnuGlbBusinessPassword3.Click += new EventHandler(this.mnuGlbBusinessPassword3_Click);
+            SetUp(this.mnuGlbBusinessPassword4, "mnuGlbBusinessPassword4", "Password 4");
+            this.mnuGlbBusinessPassword4.Click += new EventHandler(this.mnuGlbBusinessPassword4_Click);
+            this.menuOptActiveEnterprise.DropDownItems.AddRange(new ToolStripItem[] {
+            this.mnuActiveCompanyInfo, this.mnuOptionsThisCompany, this.mnuTreatmentGroups, this.mnuActiveEnterpriseTreatmentGroups,
+            this.mnuDentalRecordTexts, this.mnuAppmtsRecallSetup2, this.mnuExternalServicesBusiness, this.mnuBusinessDimensions, this.menuPassword });
+            SetUp(this.menuOptActiveEnterprise, "menuOptActiveEnterprise", "Options - Active enterprise");
+            SetUp(this.mnuActiveCompanyInfo, "mnuActiveCompanyInfo", "Enterprise info");
+            SetUp(this.mnuOptionsThisCompany, "mnuOptionsThisCompany", "Options");
+            SetUp(this.mnuTreatmentGroups, "mnuTreatmentGroups", "Treatment groups");
+            SetUp(this.mnuActiveEnterpriseTreatmentGroups, "mnuActiveEnterpriseTreatmentGroups", "Treatment groups of the enterprise");
+            SetUp(this.mnuDentalRecordTexts, "mnuDentalRecordTexts", "Dental record texts");
+            SetUp(this.mnuAppmtsRecallSetup2, "mnuAppmtsRecallSetup2", "Appointments and recall");
+            SetUp(this.mnuExternalServicesBusiness, "mnuExternalServicesBusiness", "External services");
+            SetUp(this.mnuBusinessDimensions, "mnuBusinessDimensions", "Dimensions");
+
+            // mnuALVENIA
+            this.mnuALVENIA.DropDownItems.AddRange(new ToolStripItem[] {
+            this.mnuAlveniaStatusSearch, this.mnuAlveniaPatientStatus, this.mnuAlveniaTreatmentGroups, this.mnuAlveniaNewEmployee });
+            SetUp(this.mnuALVENIA, "mnuALVENIA", "ALVENIA");
+            this.mnuALVENIA.Visible = false;
+            SetUp(this.mnuAlveniaStatusSearch, "mnuAlveniaStatusSearch", "Status search");
+            SetUp(this.mnuAlveniaPatientStatus, "mnuAlveniaPatientStatus", "Patient status");
+            SetUp(this.mnuAlveniaTreatmentGroups, "mnuAlveniaTreatmentGroups", "Treatment groups");
+            SetUp(this.mnuAlveniaNewEmployee, "mnuAlveniaNewEmployee", "New provider");
+
+            // menuWindow (the MDI window list of mainMenu1)
+            this.menuWindow.DropDownItems.AddRange(new ToolStripItem[] {
+            this.mnuCascade, this.mnuTileHorizon, this.mnuTileVertical, this.mnuArrangeIcons, this.toolStripSeparatorWindows });
+            SetUp(this.menuWindow, "menuWindow", "Window");
+            SetUp(this.mnuCascade, "mnuCascade", "Cascade");
+            this.mnuCascade.Click += new EventHandler(this.mnuCascade_Click);
+            SetUp(this.mnuTileHorizon, "mnuTileHorizon", "Tile horizontally");
+            this.mnuTileHorizon.Click += new EventHandler(this.mnuTileHorizon_Click);
+            SetUp(this.mnuTileVertical, "mnuTileVertical", "Tile vertically");
+            this.mnuTileVertical.Click += new EventHandler(this.mnuTileVertical_Click);
+            SetUp(this.mnuArrangeIcons, "mnuArrangeIcons", "Arrange icons");
+            this.mnuArrangeIcons.Click += new EventHandler(this.mnuArrangeIcons_Click);
+            this.toolStripSeparatorWindows.Name = "toolStripSeparatorWindows";
+
+            // menuInternal
+            this.menuInternal.DropDownItems.AddRange(new ToolStripItem[] { this.LicenseProfile });
+            SetUp(this.menuInternal, "menuInternal", "Internal");
+            this.menuInternal.Visible = false;
+            SetUp(this.LicenseProfile, "LicenseProfile", "License profile");
+
+            // menuHelp
+            this.menuHelp.DropDownItems.AddRange(new ToolStripItem[] {
+            this.mnuContents, this.mnuSearch2, this.toolStripSeparator11, this.mnuOpusDentalOnline, this.mnuTechnicalSupportOnline,
+            this.mnuRemoteHelpBeyondTrust, this.mnuInfoChannel, this.toolStripSeparator12, this.mnuFBDOnline, this.toolStripSeparator13, this.mnuAbout });
+            SetUp(this.menuHelp, "menuHelp", "Help");
+            SetUp(this.mnuContents, "mnuContents", "Contents");
+            this.mnuContents.Click += new EventHandler(this.mnuContents_Click);
+            SetUp(this.mnuSearch2, "mnuSearch2", "Search");
+            this.toolStripSeparator11.Name = "toolStripSeparator11";
+            SetUp(this.mnuOpusDentalOnline, "mnuOpusDentalOnline", "OPUS Dental online");
+            this.mnuOpusDentalOnline.Click += new EventHandler(this.mnuOpusDentalOnline_Click);
+            SetUp(this.mnuTechnicalSupportOnline, "mnuTechnicalSupportOnline", "Technical support online");
+            this.mnuTechnicalSupportOnline.Click += new EventHandler(this.mnuTechnicalSupportOnline_Click);
+            SetUp(this.mnuRemoteHelpBeyondTrust, "mnuRemoteHelpBeyondTrust", "Remote help");
+            SetUp(this.mnuInfoChannel, "mnuInfoChannel", "Info channel");
+            this.toolStripSeparator12.Name = "toolStripSeparator12";
+            SetUp(this.mnuFBDOnline, "mnuFBDOnline", "FBD online");
+            this.mnuFBDOnline.Click += new EventHandler(this.mnuFBDOnline_Click);
+            this.toolStripSeparator13.Name = "toolStripSeparator13";
+            SetUp(this.mnuAbout, "mnuAbout", "About");
+
+            // menuOpusWeb, menuSFM
+            SetUp(this.menuOpusWeb, "menuOpusWeb", "OpusWeb");
+            this.menuOpusWeb.Visible = false;
+            SetUp(this.menuSFM, "menuSFM", "SFM");
+            this.menuSFM.Visible = false;
+
+            // the note buttons of the patient bar, the business button and the provider selector
+            Button[] noteButtons = { this.cmdNBHealth, this.cmdNBRecall, this.cmdNBExamination, this.cmdNBBW, this.cmdNBOPG, this.cmdNBXRay,
+                this.cmdNBDeceased, this.cmdNBStatus, this.cmdNBCust, this.cmdNBNote, this.cmdNBTextRecord, this.cmdNBAnaesthesiaWanted,
+                this.cmdNoToOfferedCare, this.cmdTHInsurance };
+            string[] noteNames = { "cmdNBHealth", "cmdNBRecall", "cmdNBExamination", "cmdNBBW", "cmdNBOPG", "cmdNBXRay",
+                "cmdNBDeceased", "cmdNBStatus", "cmdNBCust", "cmdNBNote", "cmdNBTextRecord", "cmdNBAnaesthesiaWanted",
+                "cmdNoToOfferedCare", "cmdTHInsurance" };
+            for (int i = 0; i < noteButtons.Length; i++)
+            {
+                noteButtons[i].Name = noteNames[i];
+                noteButtons[i].AutoSize = true;
+                noteButtons[i].Visible = false;
+            }
+            this.flowLayoutPanel1.Name = "flowLayoutPanel1";
+            this.flowLayoutPanel1.Controls.AddRange(noteButtons);
+            this.cmdBusiness.Name = "cmdBusiness";
+            this.cboEmployee.Name = "cboEmployee";
+            this.contextMenu1.Name = "contextMenu1";
+        }
+
+        private static void SetUp(ToolStripMenuItem item, string name, string text)
+        {
+            item.Name = name;
+            item.Text = text;
+        }
+    }
+}

@@ -1,0 +1,1111 @@
+// Members of frmOPUSMain.cs that wait for what is not in the build yet; each says what it waits for (the first compiler
+// error it gives). They join again as those parts come in.
+using System;
+using System.Collections.Generic;
+using System.Windows.Forms;
+using System.Drawing.Printing;
+using System.Data;
+using OPUS.UI.General;
+using OPUS.BusinessLogic.EventArg.OpenView;
+using OPUS.BusinessLogic.Coordinators;
+using OPUS.BusinessLogic.Enums;
+using OPUS.BusinessLogic.Controllers;
+using OpusArrivalRegister;
+using OPUS.DataAccess.Main;
+using OPUS.Data.Main;
+using OPUS.DataAccess;
+using System.Timers;
+using Ionic.Zip;
+using log4net;
+using OPUS.Original;
+using System.Diagnostics;
+using OPUS.Global;
+using Infragistics.Shared;
+using Rallavik.SFM;
+using Rallavik.EPrescription.Finnish;
+using System.Runtime.InteropServices;
+using System.Data.SqlClient;
+using System.Reflection;
+using System.Xml.Serialization;
+using OPUS.BusinessLogic;
+using PatientDataSelection = OPUS.Data.Main.PatientDataSelection;
+using OPUS.UI.Main;
+using OPUS.UI.Main.Helper;
+using System.Net.Http;
+using Newtonsoft.Json;
+using OPUS.BusinessLogic;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS : frmBase
+    {
+        // waits for: The name '_belsavelAutoReadTimer' does not exist in the current context
+        private void BelsavelAutoReadTimerEventProcessor(object myObject, EventArgs myEventArgs)
+        {
+            // The timer stays stopped while the reading runs, so a long run cannot start a second
+            // one. It is restarted only after GeneralAutoReading returns.
+            _belsavelAutoReadTimer.Stop();
+
+            OpusCountry country = OpusGlobal.Instance().App.Country;
+            if (country == OpusCountry.Denmark || country == OpusCountry.Sweden)
+            {
+                GeneralAutoReading();
+            }
+
+            // From here on the period is fixed at one hour (1000 × 60 × 60 = 3,600,000 ms),
+            // whatever interval started the timer. If GeneralAutoReading throws, this line and the
+            // restart are skipped.
+            _belsavelAutoReadTimer.Interval = 1000 * 60 * 60;
+            _belsavelAutoReadTimer.Start();
+        }
+
+        // waits for: The name '_checkSmartCardTimer' does not exist in the current context
+        private void SmartCardTimerEventProcessor(object myObject, EventArgs myEventArgs)
+        {
+            // The timer stays stopped for the whole check, so a slow card query or a logout cannot
+            // overlap with the next tick.
+            _checkSmartCardTimer.Stop();
+
+            // This is set before the check, so the restart below always uses one minute (60 × 1000
+            // = 60,000 ms), whatever interval the first tick used.
+            _checkSmartCardTimer.Interval = 1000 * 60;
+
+            // A non-empty LastPKIUsername marks a card login. The && short-circuit keeps the card
+            // reader from being queried after a password login or after the name was cleared.
+            if (!String.IsNullOrWhiteSpace(frmLogin.LastPKIUsername) && PKILogin.GetManager().IsCardPulledOut())
+            {
+                // The user name is cleared before anything else, so each card removal leads to one
+                // logout or one message. When an open modal window blocks the logout, later ticks
+                // see an empty name and do not retry.
+                frmLogin.LastPKIUsername = "";
+                if (HasModalWindow())
+                {
+                    UserMessage.ShowInformation(Properties.Resources.frmOpus_MsgOpenedWindowsPreventsAutoLogout);
+                }
+                else
+                {
+                    // This handler may run off the UI thread, and Logout touches the form, so the
+                    // call is marshalled with Invoke. Invoke blocks this handler until the logout
+                    // has finished.
+                    if (InvokeRequired)
+                    {
+                        Invoke((MethodInvoker)delegate { Logout(true, true, false); });
+                    }
+                    else
+                    {
+                        Logout(true, true, false);
+                    }
+                }
+            }
+
+
+            _checkSmartCardTimer.Start();
+        }
+
+        // waits for: The type or namespace name 'frmOpusStart' could not be found
+        /// <summary>
+        /// Check to see if there is an additional modal window open.
+        /// </summary>
+        /// <returns></returns>
+        private bool HasModalWindow()
+        {
+            foreach (Form frm in Application.OpenForms)
+            {
+                if (frm.Modal)
+                {
+                    // frmOpusStart is excluded as well, so only other modal dialogs count.
+                    if (!(frm is frmOPUS) && !(frm is frmOpusStart))
+                    {
+                        // frmOPUS is always open but is not modal
+                        return true;
+                    }
+                }
+            }
+            return false;
+        }
+
+        // waits for: The name '_lockCheckTimer' does not exist in the current context
+        /// <summary>
+        /// Check if the application is locked.
+        /// </summary>
+        private void LockCheckTimerEventProcessor(object myObject, EventArgs myEventArgs)
+        {
+            _lockCheckTimer.Stop();
+            // Process.Responding tells whether the main window answers window messages. A new
+            // Process object is taken on every tick, so the value is never a cached one from an
+            // earlier tick.
+            if (!System.Diagnostics.Process.GetCurrentProcess().Responding)
+            {
+                _lockCount++;
+            }
+            else
+            {
+                _lockCount = 0;
+            }
+            // This fires on the fourth consecutive unresponsive tick (counts 1, 2, 3, 4). One
+            // responsive tick in between sets the count back to 0. The count is reset before
+            // EprescriptionClose, so another four unresponsive ticks are needed to call it again.
+            if (_lockCount > 3)
+            {
+                _lockCount = 0;
+                EprescriptionClose();
+            }
+            _lockCheckTimer.Start();
+        }
+
+        // waits for: The name 'Categories' does not exist in the current context
+        private int GetAutoReadingInterval(OpusSetting opusSetting)
+        {
+            // The setting is multiplied by 3,600,000 ms per hour, e.g. 10 gives 36,000,000 ms. The
+            // product is an int, so any setting above 596 exceeds int.MaxValue (2,147,483,647).
+            return ((int)opusSetting.GetSetting((int)Categories.ReaderOpusMail, (byte)ReaderOpusMail.AutoReadTimerIntervalIn10H)) * 60 * 60 * 1000;
+        }
+
+        // waits for: The type or namespace name 'CredicareController' could not be found
+        private void CredicareTimerEventProcessor()
+        {
+            // Every exception from the export is swallowed here, and the caller gets no sign that
+            // the run failed.
+            try
+            {
+                CredicareController controller = new CredicareController();
+                // The handler is attached only for the length of the export, so fee credits raised
+                // by this run go to the journal. If the export throws, the detach below is
+                // skipped, but the controller is local and its subscription goes out of reach with
+                // it.
+                controller.CreditFeesForCredicare += CredicareController_CreditFeesForCredicare;
+                controller.CredicareAutoExport(_objGlobal.ActiveUser.UserID);
+                controller.CreditFeesForCredicare -= CredicareController_CreditFeesForCredicare;
+            }
+            catch
+            {
+
+            }
+        }
+
+        // waits for: 'JOURNAL1' does not contain a definition for 'CreditFeesForCredicare'
+        private void CredicareController_CreditFeesForCredicare(object sender, OPUS.BusinessLogic.EventArg.CreditFeesForCredicareEventArgs e)
+        {
+            JOURNAL1.CreditFeesForCredicare(e.JournalID);
+        }
+
+        // waits for: 'ModelListType' does not contain a definition for 'PriceList'
+        private void OpenSortPricelists()
+        {
+            // The price list opens through the message broker on the Main queue, and then all
+            // forms are refreshed.
+            MessageBroker.Instance().PostMessage(this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PriceList), MessageQueues.Main);
+            RefreshAllForms();
+        }
+
+        // waits for: The name 'ShowMenuPayzmart' does not exist in the current context
+        private void menuAutomaticEntryOfPayments_DropDownOpening(object sender, EventArgs e)
+        {
+            // This is evaluated each time the menu opens, so the items follow the current country.
+            // For any other country no Show method is called.
+            if (OpusGlobal.Instance().App.Country == OpusCountry.Sweden)
+            {
+                ShowMenuPayzmart();
+                ShowMenuRivr();
+            }
+            else if (OpusGlobal.Instance().App.Country == OpusCountry.Denmark)
+            {
+                ShowMenuCredicare();
+                ShowMenuSveaFinans();
+                ShowMenuPayEx();
+            }
+        }
+
+        // waits for: The name 'OpenFrmSnomedToothHealthStatus' does not exist in the current context
+        private void mnuSNOMED_Click(object sender, EventArgs e)
+        {
+            OpenFrmSnomedToothHealthStatus();
+        }
+
+        // waits for: The type or namespace name 'frmCfgAccLink' could not be found
+                    new frmCfgAccLink().CreateAccountsAccordingToStandard(businessLicenseId);
+
+        // waits for: 'EconomyController' does not contain a definition for 'AddHonRedGrpGAccount'
+        private void UpdateAccountsNorwayAddHonRedGrpG()
+        {
+            foreach (DSControlFiller.BusinessRow businessRow in _objGlobal.DSControlFiller.Business)
+            {
+                var businessDataRow = (DataRow)businessRow;
+                var businessId = (int)businessDataRow["ActorID"];
+                var businessLicenseId = (int)businessDataRow["BusinessLicenseID"];
+
+                // No external service license list is consulted here. Every business with an
+                // active license gets the account.
+                if ((bool)businessDataRow["ActiveLicense"])
+                {
+                    BusinessLogic.Facade.Economy.AddHonRedGrpGAccount(businessId, businessLicenseId);
+                }
+            }
+        }
+
+        // waits for: The name 'Categories' does not exist in the current context
+        private void UpdateAccountsToBellaren()
+        {
+            OpusSetting opusSetting = new OpusSetting(false);
+            var externalServiceFetcher = new ExternalServiceFetcher();
+            // This is the same license list as in UpdateAccountsToNorwegianStandard, but here it
+            // is the licensed businesses whose accounts are rebuilt.
+            List<int> businessesWithBellaren = externalServiceFetcher
+                .GetBusinessesWithLicence(Entity.ExternalServiceLicense.GetHashCode());
+
+            foreach (DSControlFiller.BusinessRow businessRow in _objGlobal.DSControlFiller.Business)
+            {
+                int businessId = (int)((DataRow)businessRow)["ActorID"];
+                bool isBusinessWithBellarenLicense = ! (businessesWithBellaren.IndexOf(businessId) == -1);
+                bool bellarenAccountSettingUpdated = (bool)opusSetting.GetSetting(
+                    (int)Categories.Economic,
+                    (byte)EconomicSetup.EkonomiWasSetup,
+                    businessId,
+                    SettingType.Business);
+
+                // The rebuild runs only while EkonomiWasSetup is true for the business. The flag
+                // is saved as "False" after the new accounts exist, so each business is rebuilt
+                // once. If deletion or creation throws, the flag stays true and the next call
+                // tries again.
+                if (isBusinessWithBellarenLicense && bellarenAccountSettingUpdated)
+                {
+                    int businessLicenseId = (int)((DataRow)businessRow)["BusinessLicenseId"];
+                    _objGlobal.MainWebService.DeleteAccountsForBusiness(businessLicenseId);
+                    new frmCfgAccLink().CreateAccountsAccordingToStandard(businessLicenseId);
+                    opusSetting.SaveSetting((int)Categories.Economic, (byte)EconomicSetup.EkonomiWasSetup, businessId, SettingType.Business, "False");
+                }
+            }
+        }
+
+        // waits for: The name 'PerformLogout' does not exist in the current context
+        private void V8RunCommand(string command)
+        {
+            if (string.IsNullOrEmpty(command))
+            {
+                return;
+            }
+
+            // Mirror requests only sync the patient, business and employee selection. They neither
+            // bring the window forward nor run a function.
+            bool mirrorRequest = ElderixMirrorRequest(command);
+
+            if (!mirrorRequest)
+            {
+                // The window is shown before the command is parsed. A command that later fails the
+                // focus check or validation still leaves the window in front.
+                ElderixShowOpusWindow();
+            }
+
+            // Logout is handled before the focus check, so it is carried out even while a modal
+            // window keeps the form from getting focus. _elderixPerformingLogout keeps a repeated
+            // logout command from starting a second logout.
+            if (ElderixLogoutRequest(command))
+            {
+                if (!_elderixPerformingLogout)
+                {
+                    PerformLogout();
+                }
+
+                return;
+            }
+
+            if (!ElderixCanGetFocus(mirrorRequest))
+            {
+                return;
+            }
+
+            int customerId = 0;
+            int businessId = 0;
+            int employeeId = 0;
+            string function = string.Empty;
+            List<int> ids = new List<int>();
+            List<Guid> guids = new List<Guid>();
+            string parameters = string.Empty;
+            string functionEncrypted = string.Empty;
+            string functionEncryptedMirror = string.Empty;
+            string functionDecrypted = string.Empty;
+
+            // Every selection and function run depends on this succeeding. An invalid command
+            // returns with nothing changed apart from the window being shown.
+            bool valid = new ElderixBridge().ValidateCommand(command, out customerId, out businessId, out employeeId, out function, out ids, out parameters, out guids, out functionEncrypted, out functionEncryptedMirror, out functionDecrypted);
+
+            if (!valid)
+            {
+                return;
+            }
+
+            // This runs on every valid command. It writes EnableChangePatientInJournalAccounts as
+            // "True" whenever IsCustomerChangeDisabledInElderix returns false.
+            ElderixDisableCustomerChangeInV7();
+
+            ElderixSelectPatientBusinessEmployee(customerId, businessId, employeeId, command);
+
+            if (!mirrorRequest)
+            {
+                ElderixRunFunction(function, ids, parameters, guids, functionDecrypted);
+            }
+        }
+
+        // waits for: The name 'FillBusinessSelector' does not exist in the current context
+        /// <summary>
+        /// Selects the business and employee in V7. Will also fill the respective dropdown.
+        /// </summary>
+        /// <param name="businessId">The business to activate in V7.</param>
+        /// <param name="employeeId">The employee to activate in V7.</param>
+        private void ElderixSelectBusinessEmployee(int businessId, int employeeId)
+        {
+            // The selector is filled before it is set, so businessId is among its items. The
+            // employee selector is filled for that business before the employee is activated, so
+            // the business has to come first.
+            FillBusinessSelector();
+            SetBusinessSelector(businessId, false, false);
+
+            FillEmployeeSelector(businessId, false, false);
+            _objGlobal.ChangeActiveEmployee(this, employeeId, businessId, false);
+        }
+
+        // waits for: The type or namespace name 'Journal' could not be found
+        /// <summary>
+        /// Closes the Journal form if open.
+        /// </summary>
+        private void V8CloseJournal()
+        {
+            Journal journal = (Journal)this.GetOpenedForm(typeof(Journal));
+            if (journal != null)
+            {
+                journal.Close();
+            }
+        }
+
+        // waits for: The type or namespace name 'ElderixBridge' could not be found
+        /// <summary>
+        /// Runs the Elderix function.
+        /// </summary>
+        /// <param name="function">The function to run.</param>
+        /// <param name="ids">List of ids to be used.</param>
+        /// <param name="parameters">Parameters to be used like the deprecated access token.</param>
+        /// <param name="guids">List of Guids to be used.</param>
+        /// <param name="title">Decrypted value of the title in case of browser communication document.</param>
+        private void ElderixRunFunction(string function, List<int> ids, string parameters, List<Guid> guids, string title)
+        {
+            // Branches are tested in this order and the first match returns. A branch with an
+            // ids.Count or guids.Count condition falls through to later checks when the count is
+            // not exactly one, and finally reaches the not-supported message.
+            ElderixBridge elderixBridge = new ElderixBridge();
+
+            if (elderixBridge.IsFunctionFound(function, "AboutOpusDental"))
+            {
+                OpenAbout();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "AccountingSoftware"))
+            {
+                OpenSetupWorkstationAccountingLink();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ActivityEventLog"))
+            {
+                OpenReportsAuditing();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ActivityLogging"))
+            {
+                OpenSetupAllAuditing();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "Appointments"))
+            {
+                OpenAppointments();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "AppointmentBookTexts"))
+            {
+                OpenAppointmentBookTexts();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "AppointmentStatistics"))
+            {
+                // Branches that pass true to their open method, and those that open the dental
+                // record, return without minimizing, so the window stays in front.
+                OpenAppointmentStatistics(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "AuthorizationAssignment"))
+            {
+                OpenAuthorizationAssignment();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "CardPayment"))
+            {
+                OpenCard();
+                ElderixMinimizeToTaskBar();
+                // title is the decrypted function value. The browser refresh runs only after the
+                // window has been minimized, and the same order applies to cash payment and
+                // invoicing.
+                ElderixBrowserRefresh(title);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "CashPayment"))
+            {
+                OpenCash();
+                ElderixMinimizeToTaskBar();
+                ElderixBrowserRefresh(title);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "CheckoutDiary"))
+            {
+                // checkout diary
+                OpenOpusEconomy(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "CompanyInformation"))
+            {
+                OpenActiveCompanyInfo();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "CommunicationDocument") && ids.Count == 1)
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.CommunicationDocument, ids[0], Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "CommunicationTemplate") && guids.Count == 1)
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.CommunicationTemplate, -1, guids[0], -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "CommunicationTemplates"))
+            {
+                OpenDentalRecord(false, ElderixJournalFunction.CommunicationTemplates, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "CommunicationTemplatesEdit"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.CommunicationTemplatesEdit, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "CountyStatistics") && ids.Count == 1)
+            {
+                OpenTVR2008List(new OpenTVR008ListEventArgs(true, ids[0].ToString(), true));
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "DentalRecordStatistics"))
+            {
+                OpenDRStatistic(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "DentalJournalPrintout"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.DentalJournalPrintout, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "DeviationStatistics"))
+            {
+                OpenDeviationStatistics();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EconomicAppBookStatistics"))
+            {
+                OpenEconomickSchedularStatisticsFromElderix();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EditTemplates"))
+            {
+                OpenEditTemplates();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EmailHistory"))
+            {
+                OpenEmailHistory(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "Epicrisis") && ids.Count == 1)
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.Epicrisis, ids[0], Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EpicrisisEndodontics"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.EpicrisisEndodontics, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EpicrisisGeneral"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.EpicrisisGeneral, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EpicrisisParodBarGraph"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.EpicrisisParodBarGraph, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EpicrisisParodVisibleTeeth"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.EpicrisisParodVisibleTeeth, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EpicrisisReceived") && ids.Count == 1)
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.EpicrisisReceived, ids[0], Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EpicrisisSurgery"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.EpicrisisSurgery, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EpicrisisTrauma"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.EpicrisisTrauma, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "Epidemiology"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.Epidemiology, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EPrescriptionNew"))
+            {
+                OpenEprescriptionCreateNew();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "EPrescriptionHistory"))
+            {
+                OpenEPrescriptionHistory();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ExaminationAndTreatmentRecommendations"))
+            {
+                // diagnose coding exam/treat
+                OpenDentalRecordElderix(false, ElderixJournalFunction.ExaminationAndTreatmentRecommendations, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ExportArchiveQuery"))
+            {
+                OpenArchiveList(false, true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ExportDentiGroup"))
+            {
+                OpenToolsExportDentiGroup();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ExportedInvoiceHistory"))
+            {
+                // Export Invoice history wizard
+                OpenInvoicePayment(function, null, parameters);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ExportPatient"))
+            {
+                OpenToolsExportPatOpus();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ExtendedPatientCategories"))
+            {
+                OpenPatientCategories();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ExternalRemitanceResponse"))
+            {
+                OpenDentalRecord(false, ElderixJournalFunction.ExternalRemitanceResponse, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ExternalService"))
+            {
+                OpenExternalService();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "GetReferal") && ids.Count == 1)
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.GetReferal, ids[0], Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ImportPatient"))
+            {
+                OpenToolsImportPatOpus();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "Invoicing"))
+            {
+                OpenInvoice(false);
+                ElderixMinimizeToTaskBar();
+                ElderixBrowserRefresh(title);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "MaterialRegister"))
+            {
+                OpenMaterials(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "NewDeviation"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.NewDeviation, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "NewRecallCards"))
+            {
+                OpenPrintRecallCards();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "OpenDeviation") && ids.Count == 1)
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.OpenDeviation, ids[0], Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PatientLoyalty"))
+            {
+                OpenPatientLoyalty(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PatientMedicines"))
+            {
+                OpenPatientMedicines();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PatientStatistics"))
+            {
+                OpenPatientStatistics(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PaymentExport"))
+            {
+                OpenInvoicePayment(function, ids, parameters);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PaymentOverview"))
+            {
+                OpenPaymentSurvey(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PaymentPlan"))
+            {
+                OpenInvoicePayment(function, ids, parameters);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PaymentReminder"))
+            {
+                OpenInvoicePayment(function, ids, parameters);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PerioChart"))
+            {
+                clsPerio perio = new clsPerio();
+                // This starts a new perio chart with id 0. PerioChartSelected below passes false
+                // and the given id instead.
+                perio.StartPerio(true, 0, false, true, false, null);
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PerioChartNew"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.PerioChartNew, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PerioChartSelected") && ids.Count == 1)
+            {
+                clsPerio perio = new clsPerio();
+                perio.StartPerio(false, ids[0], false, true, false, null);
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PredefinedBookings"))
+            {
+                OpenPredefinedBookings();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PredefinedMacros"))
+            {
+                OpenPredefinedMacros();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PredefinedPreblock"))
+            {
+                OpenPredefinedPreblock();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PredefinedRecordTexts"))
+            {
+                OpenRecordText(false, true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "Pricelist"))
+            {
+                OpenPriceList(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PersonalRecordsCollectedPrintout"))
+            {
+                try // open a printout window closes opus, therefore a try - catch.
+                {
+                    PrintPersonalDataActPrintOut();
+                }
+                catch { }
+
+                // Any exception from the printout is discarded, and the window is minimized
+                // regardless.
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "Prescription"))
+            {
+                OpenPrescription();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PrinterSettings"))
+            {
+                OpenPrinterSetup();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PrintPatientLetter"))
+            {
+                // ids[0] is read here without a count check, as in PrintReceiptOrInvoice,
+                // PrintReceiptOrInvoiceDetailed and Xray. These functions need at least one id,
+                // otherwise ArgumentOutOfRangeException is thrown.
+                OpenDentalRecordElderix(false, ElderixJournalFunction.PrintPatientLetter, ids[0], Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PrintReceiptOrInvoice"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.PrintReceiptOrInvoice, ids[0], Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "PrintReceiptOrInvoiceDetailed"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.PrintReceiptOrInvoiceDetailed, ids[0], Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ReadFile"))
+            {
+                OpenAutoReaderReadFile(AutoReadEnum.AutoReaderReadFile);
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ReaderReports"))
+            {
+                OpenAutoReaderReports();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "RecallCardsHistory"))
+            {
+                OpenGetBatchBookings();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ReceivedReferal"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.ReceivedReferal, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ResourceManager"))
+            {
+                OpenResources();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "RegistrationCard"))
+            {
+                OpenRegistrationCardActiveEmployee();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "ReferalsEpicrisesReport"))
+            {
+                OpenListEpikris();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "SendEmail"))
+            {
+                // This needs an active customer for its ActorID. ShowDialog blocks until the mail
+                // form is closed, and only then is the window minimized.
+                DataSet ds = OpusGlobal.Instance().MainWebService.GetPatientDynamicByID(OPUS.Data.Main.PatientDataSelection.AllDirections, ((OPUS.Data.Main.Actor)OpusGlobal.Instance().ActiveCustomer).ActorID);
+                frmSendMail myfrmSendMail = new OPUS.UI.Main.frmSendMail(ref ds, "Patient", "Email", -1);
+                myfrmSendMail.ShowDialog();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "SendReferal"))
+            {
+                OpenDentalRecordElderix(false, ElderixJournalFunction.SendReferal, -1, Guid.Empty, -1);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "SmsInformation"))
+            {
+                OpenSmsInformation();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "SmsSettings"))
+            {
+                OpenSMSSetting(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "SortPricelists"))
+            {
+                OpenSortPricelists();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "StatisticsForCancelledOrAbsentee"))
+            {
+                OpenWaitingListStatistics(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "TurnoverOverview"))
+            {
+                OpenTurnoverSurvey(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "UnpaidReceivable"))
+            {
+                OpenOutstandingSurvey(true);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "WorkingScheduler"))
+            {
+                OpenWorkingSchedulerThisProvider(true);
+                return;
+            }
+
+            // Here the id goes to the last argument, not to the id slot that the other record
+            // functions use.
+            if (elderixBridge.IsFunctionFound(function, "Xray"))
+            {
+                // diagnose coding xray
+                OpenDentalRecordElderix(false, ElderixJournalFunction.Xray, -1, Guid.Empty, ids[0]);
+                return;
+            }
+
+            if (elderixBridge.IsFunctionFound(function, "XrayStart"))
+            {
+                OpenImagingSoftware();
+                ElderixMinimizeToTaskBar();
+                return;
+            }
+
+            // Command not recognized
+            UserMessage.ShowInformation(string.Format(OPUS.UI.Main.Properties.Resources.ElderixBridge_CommandNotSupported, function));
+            // Unknown commands end here, and so do commands whose id or guid count did not fit
+            // their branch. The window is minimized only after the message is closed.
+            ElderixMinimizeToTaskBar();
+        }
+
+        // waits for: The name 'Categories' does not exist in the current context
+        private void ElderixDisableCustomerChangeInV7()
+        {
+            if (!OpusGlobal.Instance().IsCustomerChangeDisabledInElderix())
+            {
+                OpusSetting opusSetting = new OpusSetting(false);
+                opusSetting.SaveSetting((int)Categories.GeneralSetup, (byte)GeneralSetup.EnableChangePatientInJournalAccounts, "True");
+            }
+        }
+
+        // waits for: The type or namespace name 'ElderixBrowserRefresh' does not exist in the namespace 'OPUS.UI.Main'
+            new OPUS.UI.Main.ElderixBrowserRefresh().Refresh(title);
+
+        // waits for: The name 'OpenReconciliation' does not exist in the current context
+        private void mnuReconciliation_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                // Exceptions are passed to HandleError so that they do not escape the menu click
+                // handler.
+                OpenReconciliation();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenReprintReconciliation' does not exist in the current context
+        private void mnuReprintReconciliation_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenReprintReconciliation();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The type or namespace name 'OptinHelper' could not be found
+            new OptinHelper().SetInvoiceButton(((OPUS.Data.Main.Actor)_objGlobal.ActiveBusiness).ActorID, ((OPUS.Data.Main.Actor)_objGlobal.ActiveCustomer).ActorType, _cmdInvoice, Properties.Resources.OPUS_cmdInvoice_Text);
+
+        // waits for: The name 'OpenSortPricelists' does not exist in the current context
+        private void MenuListOfPriceLists_Click(object sender, EventArgs e)
+        {
+            OpenSortPricelists();
+        }
+
+        // waits for: The name 'V8RunCommand' does not exist in the current context
+        /// <summary>
+        /// Executes the command from elderix.
+        /// </summary>
+        /// <param name="command">The command from elderix.</param>
+        private void ElderixExecuteCommand(string command)
+        {
+            // The flag is set on the calling thread before marshalling, and the invoked call sets
+            // it again on the UI thread.
+            _v8Hybrid = true;
+
+            // Invoke is synchronous. The sender's thread waits until the command has finished,
+            // including any dialog it opens with ShowDialog.
+            if (InvokeRequired)
+            {
+                Invoke((MethodInvoker)delegate { ElderixExecuteCommand(command); });
+                return;
+            }
+
+            V8RunCommand(command);
+        }
+
+        // waits for: The name 'ElderixSelectBusinessEmployee' does not exist in the current context
+        /// <summary>
+        /// Selects the customer in V7 if one is present. Also select business and employee.
+        /// </summary>
+        /// <param name="customerId">The customer to activate in V7. Can be 0.</param>
+        /// <param name="businessId">The business to activate in V7.</param>
+        /// <param name="employeeId">The employee to activate in V7.</param>
+        /// <param name="command">The command from v8.</param>
+        private void ElderixSelectPatientBusinessEmployee(int customerId, int businessId, int employeeId, string command)
+        {
+            // Mirror Provider is only allowed to care about businesses and employees and nothing else.
+            if (ElderixMirrorProviderRequest(command))
+            {
+                ElderixSelectBusinessEmployee(businessId, employeeId);
+
+                return;
+            }
+
+            // A customerId of 0 leaves the active customer unchanged, and business and employee
+            // are still applied.
+            if (customerId != 0)
+            {
+                // For a mirror customer request, any open Journal is closed before the customer
+                // changes.
+                if (ElderixMirrorCustomerRequest(command))
+                {
+                    V8CloseJournal();
+                }
+
+                _objGlobal.ChangeActiveCustomer(this, customerId, true, false, true);
+            }
+
+            ElderixSelectBusinessEmployee(businessId, employeeId);
+        }
+
+    }
+}

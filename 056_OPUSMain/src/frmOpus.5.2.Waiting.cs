@@ -1,0 +1,816 @@
+// Members of frmOpus.5.2.cs that wait for what is not in the build yet; each says what it waits for (the first compiler
+// error it gives). They join again as those parts come in.
+using System;
+using System.Collections;
+using System.Data;
+using System.Diagnostics;
+using System.Globalization;
+using System.Threading;
+using System.Windows.Forms;
+using OPUS.BusinessLogic;
+using OPUS.BusinessLogic.Enums;
+using OPUS.Data.Main;
+using OPUS.Global;
+using OPUS.UI.General;
+using OPUS.UI.Dental;
+using OPUS.UI.Main;
+using OPUS.UI.Scheduler;
+using OPUS.Original;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS : frmBase
+    {
+        // waits for: The name 'OpenEmployeeArchive' does not exist in the current context
+        private void mnuSelectEmployee_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenEmployeeArchive();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenSearch' does not exist in the current context
+        private void mnuSelectPatient_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenSearch();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenSMSSetting' does not exist in the current context
+        private void mnuSMSSetting_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenSMSSetting(false);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The type or namespace name 'frmSMSMultipleAppointments' could not be found
+        private void OpenSMSMultipleAppointments()
+        {
+            Refresh();
+            var frm = new frmSMSMultipleAppointments();
+            frm.Show(this);
+        }
+
+        // waits for: The name 'OpenSMSSentList' does not exist in the current context
+        private void mnuSent_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenSMSSentList();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenEmailHistory' does not exist in the current context
+        private void mnuEmailSent_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenEmailHistory(false);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenSMSRecievedList' does not exist in the current context
+        private void mnuRecieved_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenSMSRecievedList();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenPreblock' does not exist in the current context
+        private void mnuPreblock_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            try
+            {
+                OpenPreblock();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+
+        }
+
+        // waits for: The name 'OpenSetupWorkstationGeneral' does not exist in the current context
+        private void mnuGeneral_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupWorkstationGeneral();
+        }
+
+        // waits for: The type or namespace name 'OpusFormTag' could not be found
+        /// <summary>
+        /// Maximizes by docking to fill with no border instead of FormWindowState.Maximized. The
+        /// current bounds are saved in OpusFormTag first so restore can return to them; a form
+        /// whose Tag is not OpusFormTag still fills but cannot be restored to its old bounds.
+        /// </summary>
+        private void maximizeToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            if (sender.GetType() == typeof(ToolStripMenuItem)) {
+                ContextMenuStrip menu = (ContextMenuStrip)((ToolStripMenuItem)sender).GetCurrentParent();
+                if (menu.SourceControl.GetType() == typeof(RadioButton)) {
+                    Form frm = (Form)((RadioButton)menu.SourceControl).Tag;
+                    if (frm.Tag is OpusFormTag) {
+                        OpusFormTag tag = (OpusFormTag)frm.Tag;
+                        tag.RestoreLocation = frm.Location;
+                        tag.RestoreSize = frm.Size;
+                        // Reassigning Tag keeps the saved bounds even if OpusFormTag is a value
+                        // type, where changes to the cast copy would otherwise be lost.
+                        frm.Tag = tag;
+                    }
+
+                    frm.FormBorderStyle = FormBorderStyle.None;
+                    frm.WindowState = FormWindowState.Normal;
+                    frm.Dock = DockStyle.Fill;
+                    frm.BringToFront();
+                    frm.Select();
+                }
+            }
+        }
+
+        // waits for: The name 'OpenArchiveList' does not exist in the current context
+        private void mnuAutomaticRecall_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenArchiveList(true, false);
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenSchedulerSetting' does not exist in the current context
+        private void mnuOptAppointmentBook_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenSchedulerSetting();
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenWordProcessor' does not exist in the current context
+        private void mnuWordProcessor_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenWordProcessor();
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenAccountingSoftware' does not exist in the current context
+        private void mnuAccountingSoftware_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenAccountingSoftware();
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'DeletePatient' does not exist in the current context
+        private void mnuPatient_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                // Delete runs only when a customer is selected; the check handles the no-selection
+                // case itself.
+                if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Customer)) {
+                    DeletePatient();
+                }
+            }
+            catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenImagingSoftware' does not exist in the current context
+        private void mnuDigitalImaging_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenImagingSoftware();
+            }
+            catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenWordProcessor' does not exist in the current context
+        private void _cmdEconomy_Click(System.Object sender, EventArgs e)
+        {
+            OpenWordProcessor();
+        }
+
+        // waits for: The name 'OpenPatientNotepad' does not exist in the current context
+        private void cmdNBNote_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenPatientNotepad();
+        }
+
+        // waits for: The name 'OpenListEpikris' does not exist in the current context
+        private void mnuRefEpi_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenListEpikris();
+        }
+
+        // waits for: The name 'OpenEmptyHealth' does not exist in the current context
+        private void mnuEmptyHealthDeclaration_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            OpenEmptyHealth();
+        }
+
+        // waits for: The name 'OpenMaterials' does not exist in the current context
+        private void materialsBondingLinerToolStripMenuItem_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            OpenMaterials(false);
+        }
+
+        // waits for: The name 'OpenAutoReaderReadFile' does not exist in the current context
+        private void mnuReadFile_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile();
+        }
+
+        // waits for: The name 'OpenAutoReaderReports' does not exist in the current context
+        private void mnuShowReports_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReports();
+        }
+
+        // waits for: 'AutoReadEnum' does not contain a definition for 'Credicare'
+        private void mnuCredicare_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.Credicare);
+        }
+
+        // waits for: 'AutoReadEnum' does not contain a definition for 'SveaFinans'
+        private void mnuSveaFinans_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.SveaFinans);
+        }
+
+        // waits for: 'AutoReadEnum' does not contain a definition for 'PayZmart'
+        private void mnuPayzmart_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.PayZmart);
+        }
+
+        // waits for: 'AutoReadEnum' does not contain a definition for 'PayEx'
+        private void mnuPayEx_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.PayEx);
+        }
+
+        // waits for: 'AutoReadEnum' does not contain a definition for 'Rivr'
+        private void mnuRivr_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.Rivr);
+        }
+
+        // waits for: The name 'OpenSetupWorkstationPaymentTerminal' does not exist in the current context
+        private void mnuPaymentTerminal_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupWorkstationPaymentTerminal();
+        }
+
+        // waits for: The name 'OpenToolsExportDentiGroup' does not exist in the current context
+        private void mnuDentiGroup1_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenToolsExportDentiGroup();
+        }
+
+        // waits for: The name 'OpenToolsDentiGroup' does not exist in the current context
+        private void mnuDentiGroup2_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenToolsDentiGroup();
+        }
+
+        // waits for: The name 'OpenArrivalRegister' does not exist in the current context
+        private void mnuArrivalRegister_Click(object sender, EventArgs e)
+        {
+            OpenArrivalRegister(sender, e, 0);
+        }
+
+        // waits for: The name 'OpenArrivalRegister' does not exist in the current context
+        private void mnuArrivalRegister2_Click(object sender, EventArgs e)
+        {
+            OpenArrivalRegister(sender, e, 1);
+        }
+
+        // waits for: The name 'OpenWaitingListStatistics' does not exist in the current context
+        private void mnuAbsenteeCanceled_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenWaitingListStatistics(false);
+        }
+
+        // waits for: The name 'OpenServiceFunctions' does not exist in the current context
+        private void mnuServiceFunctions_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenServiceFunctions();
+        }
+
+        // waits for: The type or namespace name 'frmPreDefBookingText' could not be found
+        private void OpenAppointmentBookTexts()
+        {
+            try
+            {
+                var frmBookignText = new frmPreDefBookingText();
+                frmBookignText.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }            
+        }
+
+        // waits for: The name 'ObjUIScheduler' does not exist in the current context
+        private void OpenPredefinedBookings()
+        {
+            try
+            {
+                // After the booking model dialog, the appointment view is refreshed so that any
+                // model changes appear at once.
+                ObjUIScheduler.OpenBookingModel(this);
+                ObjUIScheduler.RefreshAppointments(null);
+            }
+            catch (Exception ex)
+            {                
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The type or namespace name 'frmChangeLanguage' could not be found
+        /// <summary>
+        /// The chosen culture is passed by ref and replaced by the dialog. The setting is saved
+        /// only when it differs from the stored one, so the choice persists across restarts. The
+        /// live UI is rebuilt only when it differs from the current thread culture.
+        /// </summary>
+        private void mnuChangeLanguage_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                var currentLanguage = CultureInfo.CurrentUICulture;
+                var frmLanguage = new frmChangeLanguage();
+                var result = frmLanguage.ShowDialog(this, ref currentLanguage);
+                if (result == DialogResult.OK)
+                {
+                    if (currentLanguage.IetfLanguageTag != Properties.Settings.Default.UICulture)
+                    {
+                        Properties.Settings.Default.UICulture = currentLanguage.IetfLanguageTag;
+                        Properties.Settings.Default.Save();
+                    }
+                    if (currentLanguage.IetfLanguageTag != CultureInfo.CurrentUICulture.IetfLanguageTag)
+                    {
+                        // Only the UI thread's culture changes; Translate and the refresh calls
+                        // that follow must run after it so they pick up strings in the new
+                        // language.
+                        Thread.CurrentThread.CurrentUICulture = currentLanguage;
+                        Translate();
+                        UpdateTranslations();
+                        FillBusinessSelector();
+                        RefreshActiveUserData();
+                        RefreshActiveOfficeData();
+                        RefreshActiveCustomerData(false, false);
+                        RefreshCustomerMenu();
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenPlannerEmployee' does not exist in the current context
+        private void mnuPlannerEmployee_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenPlannerEmployee();
+        }
+
+        // waits for: 'ElderixJournalFunction' does not contain a definition for 'OpenJournalForPrint'
+        /// <summary>
+        /// After opening the record for printing, the open Journal form is found by type and
+        /// printed; if no Journal is open, nothing prints.
+        /// </summary>
+        private void mnuDentalRecord2_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenDentalRecord(true, ElderixJournalFunction.OpenJournalForPrint, -1, Guid.Empty, -1);
+            Journal frm = (Journal)GetOpenedForm(typeof(Journal));
+            if (frm != null) {
+                frm.PrintJournal();
+            }
+        }
+
+        // waits for: The name 'OpenInsurenceSettlementList' does not exist in the current context
+        private void mnuInsuranceSettlement_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenInsurenceSettlementList();
+
+
+        }
+
+        // waits for: The name 'OpenOpusEconomy' does not exist in the current context
+        private void mnuOpusEconomy_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenOpusEconomy(false);
+        }
+
+        // waits for: The name 'AnnouncementType' does not exist in the current context
+        private void mnuAnnouncement_Click(object sender, EventArgs e)
+        {
+            OpenAnnouncement(sender, new OpusAnnouncementEventArgs(AnnouncementType.Manual));
+        }
+
+
+        // waits for: The type or namespace name 'frmSMSInfo' could not be found
+        private void OpenSmsInformation()
+        {
+            try
+            {
+                var frmInfo = new frmSMSInfo();
+                frmInfo.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'modPrintOuts' does not exist in the current context
+        /// <summary>
+        /// Prints each section in turn. An exception in any step stops the remaining printouts and
+        /// is reported once. The perio printout receives patientID -1 rather than actorID.
+        /// </summary>
+        private void PrintPersonalData(int actorID)
+        {
+            Refresh();
+            int patientID = -1;
+            bool showTeeth = true;
+            bool dialogPeriod = false;
+            object reg = null;
+
+            try {
+                modPrintOuts.PrintPatientInfo();
+                ObjUIScheduler.PrintAppointmentsByPatientID(actorID);
+                modPrintOuts.PrintJourn();
+                new UIDental().PrintHealthHistoryByPatientID(actorID);
+                modPrintOuts.PrintTechnicalScheme();
+                modPrintOuts.PrintTraumaScheme();
+                modPrintOuts.PrintReferrals();
+                modPrintOuts.PrintEpicrisis();
+                modPerio.PrintParod(patientID, showTeeth, dialogPeriod, reg);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The type or namespace name 'SMS' could not be found
+        /// <summary>
+        /// A single SMS is built for the active patient and edited in frmSMS. The list is saved
+        /// only on OK, and each entry in smsList is written, since the dialog works on that list.
+        /// When checkSMSService is true, the send returns silently if the SMS service is not usable
+        /// for the active business.
+        /// </summary>
+        private void SendPatientSMS(bool checkSMSService)
+        {
+            var uiSms = new SMS();
+            if (checkSMSService)
+            {
+                if (!uiSms.IsServiceStateOK(_objGlobal.ActiveBusiness.ActorID, true))
+                {
+                    return;
+                }
+            }
+            ArrayList smsList = new ArrayList(1);
+            // Booking ID -1 is passed to obtain a DataSet for the new rows, which UpdateSMS later
+            // writes into.
+            DataSet dsSMS = uiSms.GetSMSByBookingID(-1);
+            DateTime Time = System.DateTime.Now;
+            DataSMS objSMS = uiSms.SetupSMS(SMS_Type._NONE, _objGlobal.ActiveCustomer.ActorID, _objGlobal.ActiveEmployee.ActorID, _objGlobal.ActiveBusiness.ActorID, Time, Time, 0M, 0);
+            objSMS.SMSStatus = SMS_Status.Editing;
+            smsList.Add(objSMS);
+            var frmSms = new frmSMS(smsList, false);
+
+            if (frmSms.ShowDialog() == DialogResult.OK)
+            {
+                foreach (var sms in smsList)
+                {
+                    uiSms.UpdateSMS(dsSMS, (DataSMS)sms);
+                }
+            }
+        }
+
+        // waits for: The type or namespace name 'SMS' could not be found
+        /// <summary>
+        /// Same flow as SendPatientSMS, but with no patient (actor 0), blank text and receivers,
+        /// and only the originally created object saved on OK.
+        /// </summary>
+        private void SendGeneralSMS(bool checkSMSService)
+        {
+            var uiSms = new SMS();
+            if (checkSMSService)
+            {
+                if (!uiSms.IsServiceStateOK(_objGlobal.ActiveBusiness.ActorID, true))
+                {
+                    return;
+                }
+            }
+            ArrayList smsList = new ArrayList(1);
+            DataSet dsSMS = uiSms.GetSMSByBookingID(-1);
+            DateTime Time = System.DateTime.Now;
+            DataSMS objSMS = uiSms.SetupSMS(SMS_Type._NONE, 0, _objGlobal.ActiveEmployee.ActorID, _objGlobal.ActiveBusiness.ActorID, Time, Time, 0M, 0);
+            objSMS.SMSText = "";
+            objSMS.SMSReceivers = "";
+            objSMS.SMSStatus = SMS_Status.Editing;
+            smsList.Add(objSMS);
+            var frmSms = new frmSMS(smsList);
+
+            if (frmSms.ShowDialog(this) == DialogResult.OK)
+            {
+                uiSms.UpdateSMS(dsSMS, objSMS);
+            }
+        }
+
+        // waits for: 'ElderixJournalFunction' does not contain a definition for 'OpenJournalForPrint'
+        private void mnuCostEstimate_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenDentalRecord(false, ElderixJournalFunction.OpenJournalForPrint, -1, Guid.Empty, -1);
+            UserMessage.ShowInformation(string.Format("{0}\n{1}\n{2}", Properties.Resources.frmOpus_msgOpenCostEstimate, Properties.Resources.frmOpus_msgOpenCostEstimate2, Properties.Resources.frmOpus_msgOpenCostEstimate3));
+        }
+
+        // waits for: The name 'OpenCustomerFormByID' does not exist in the current context
+        /// <summary>
+        /// Searches for the customer record with CustomerNo -32001 and makes it the active
+        /// customer, if it is not already, before opening its card. Each matching row repeats this
+        /// step; no match does nothing.
+        /// </summary>
+        private void mnuRegisterCardFK65_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpusGlobal objGlobal = OpusGlobal.Instance();
+                var dsCust = objGlobal.MainWebService.GetCustomerByCustomerNo(-32001);
+
+                foreach (DataRow resultRow in dsCust.Tables["Customer"].Rows) {
+                    if ((int)resultRow["CustomerNo"] == -32001) {
+                        int activeCustActorID = objGlobal.ActiveCustomer.ActorID;
+                        int resultActorID = (int)resultRow["ActorID"];
+                        if (resultActorID != activeCustActorID) {
+                            objGlobal.ChangeActiveCustomer(sender, ActorType.FK65ActorID, resultActorID, false, false, false, false);
+                        }
+
+                        OpenCustomerFormByID(objGlobal.ActiveCustomer.ActorID, objGlobal.ActiveCustomer.ActorType, true, true, -1, -1);
+                    }
+                }
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The type or namespace name 'frmEmailSettings' could not be found
+        private void mnuEmailSettings_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            try {
+                frmEmailSettings frmEmail = new frmEmailSettings(_objGlobal.ActiveBusiness.ActorID);
+                frmEmail.ShowDialog(this);
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenPrintInvoicesList' does not exist in the current context
+        private void mnuInvoices_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenPrintInvoicesList();
+        }
+
+        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+                new UISeTVR2008().TandenCheckPatient();
+
+        // waits for: The name 'BalanceLoadType' does not exist in the current context
+        private void mnuInitialComp2008_Click(object sender, EventArgs e)
+        {
+            OpenInitialBalance(BalanceLoadType.ForTVR2008);
+        }
+
+        // waits for: The name 'OpenSMSMultipleAppointments' does not exist in the current context
+        private void mnuSMSMultipleAppointments_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenSMSMultipleAppointments();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenAppointments' does not exist in the current context
+        /// <summary>
+        /// Logged as a feature start before opening, so the timing includes the opening of the
+        /// appointment book.
+        /// </summary>
+        private void _cmdAppointments_Click(Object eventSender, EventArgs eventArgs)
+        {
+            PerformanceLogger.Instance.FeatureStarted("Appointments_FromButton", "_cmdAppointments_Click");
+            OpenAppointments();
+        }
+
+        // waits for: The name 'OpenAppointments' does not exist in the current context
+        private void mnuAppointments_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAppointments();
+        }
+
+        // waits for: The name 'OpenSetupWorkstationAccountingLink' does not exist in the current context
+        private void mnuAccountingSoftw_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupWorkstationAccountingLink();
+        }
+
+        // waits for: The type or namespace name 'OpusFormTag' could not be found
+        /// <summary>
+        /// Undoes the fill-style maximize done by maximizeToolStripMenuItem_Click: restores border,
+        /// undocks, and puts back the location and size saved in OpusFormTag.
+        /// </summary>
+        private void RestoreDown_ToolStripMenuItem_Click(System.Object sender, System.EventArgs e)
+        {
+            Form frm = null;
+            if (sender.GetType() == typeof(ToolStripMenuItem)) {
+                var menuStrip = (ContextMenuStrip)((ToolStripMenuItem)sender).GetCurrentParent();
+                if ((menuStrip.SourceControl as RadioButton) != null) {
+                    frm = (Form)((RadioButton)menuStrip.SourceControl).Tag;
+                }
+            }
+            else if (sender is Button) {
+                frm = this.ActiveForm;
+            }
+
+            if (frm != null) {
+                frm.SuspendLayout();
+                frm.FormBorderStyle = FormBorderStyle.Sizable;
+                frm.Dock = DockStyle.None;
+                frm.WindowState = FormWindowState.Normal;
+                if (frm.Tag is OpusFormTag) {
+                    frm.Location = ((OpusFormTag)frm.Tag).RestoreLocation;
+                    var s = ((OpusFormTag)frm.Tag).RestoreSize;
+                    // An empty RestoreSize means no size was saved, so the current size is kept
+                    // rather than collapsing the form to 0x0.
+                    if (!s.IsEmpty) {
+                        frm.Size = ((OpusFormTag)frm.Tag).RestoreSize;
+                    }
+                }
+
+                frm.ResumeLayout();
+                frm.BringToFront();
+                frm.Select();
+            }
+        }
+
+        // waits for: The name 'OpenPrintRecallCards' does not exist in the current context
+        private void mnuNewPrint_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenPrintRecallCards();
+        }
+
+        // waits for: The name 'OpenGetBatchBookings' does not exist in the current context
+        private void mnuBatchPrint_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            OpenGetBatchBookings();
+        }
+
+        // waits for: The name 'BackupDatabase' does not exist in the current context
+        private void mnuBackupDatabase_Click(System.Object sender, System.EventArgs e)
+        {
+            BackupDatabase();
+        }
+
+        // waits for: The name 'RestoreDatabase' does not exist in the current context
+        private void mnuRestoreDatabase_Click(System.Object sender, System.EventArgs e)
+        {
+            RestoreDatabase();
+        }
+
+        // waits for: The name 'OpenSetupAllHourlyRates' does not exist in the current context
+        private void mnuHourlyRates_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupAllHourlyRates();
+        }
+
+        // waits for: The name 'OpenAppointmentBookTexts' does not exist in the current context
+        private void mnuAppointmentBookTexts_Click(object sender, EventArgs e)
+        {
+            OpenAppointmentBookTexts();
+        }
+
+        // waits for: The name 'OpenPredefinedBookings' does not exist in the current context
+        private void mnuPredefinedBookings_Click(object sender, EventArgs e)
+        {
+            OpenPredefinedBookings();
+        }
+
+        // waits for: The name 'OpenSmsInformation' does not exist in the current context
+        private void mnuSMSInfo_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSmsInformation();
+        }
+
+        // waits for: The name 'SendPatientSMS' does not exist in the current context
+        private void mnuSendSMS1_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+            	// Repaint the main window first so the menu area is not left undrawn behind the
+            	// dialog that follows.
+            	Refresh();
+                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
+                {
+                    SendPatientSMS(true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'SendGeneralSMS' does not exist in the current context
+        private void mnuSendSMS2_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+            	Refresh();
+                SendGeneralSMS(true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'PrintPersonalData' does not exist in the current context
+        private void PrintPersonalDataActPrintOut()
+        {
+            try {
+                Refresh();
+                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
+                {
+                    PrintPersonalData(_objGlobal.ActiveCustomer.ActorID);
+                }
+            }
+            catch (Exception ex)
+            {
+            	HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenTVR2008List' does not exist in the current context
+        private void mnuFKTVR2008List_Click(object sender, EventArgs e)
+        {
+            OpenTVR2008List(new OpenTVR008ListEventArgs(false, "", false));
+        }
+
+        // waits for: The name 'OpenDentalCareContract2008List' does not exist in the current context
+        private void mnuDentalCareContract2008list_Click(object sender, EventArgs e)
+        {
+          OpenDentalCareContract2008List(sender, e);
+        }
+
+        // waits for: The name 'PrintPersonalDataActPrintOut' does not exist in the current context
+        private void mnuPersDataActPrOut_Click(System.Object sender, System.EventArgs e)
+        {
+            PrintPersonalDataActPrintOut();
+        }
+
+    }
+}
