@@ -25,6 +25,33 @@ namespace OPUS.Main
         AutoChooseVIPTreatments = 19,
         AutomateProcedureCodes = 20,
         SendBasedOnTypePatientEHealth = 21,
-        SendDiagnosesToEHealth = 22
+        SendDiagnosesToEHealth = 22,
+        // Written from 056's frmOPUS SetWindowState/SaveWindowState (setting group 11000): the setting codes of the
+        // window state and bounds and the other settings ReadSettingsFromRegistry moves there, as 070's OpusDBPredef
+        // seeds them (rows 312-335).
+        WindowState = 1,
+        PxHeight = 2,
+        PxWidth = 3,
+        PxTop = 4,
+        PxLeft = 5,
+        AutoReaderPath = 6,
+        AutoReaderExtension = 7,
+        AutoReaderReportType = 8,
+        KjOrtBetPlan = 9,
+        KjOrtFaktura = 10,
+        KjOrtTermin1 = 11,
+        TeknikerPasFDato = 12,
+        TeknikerCustomerSSN = 13,
+        TeknikerPasNavn = 14,
+        TeknikerPasFTel = 15,
+        CompanyTemplate = 16,
+        CardTemplate = 17,
+        UserCardsSeekField = 18,
+        DenTool = 19,
+        CTakt = 20,
+        CatLastSequenceNumber = 21,
+        DOFTransferFile = 22,
+        DanmarkTransferFile = 23,
+        SETVRTransferFile = 24
     }
 }
