@@ -410,6 +410,243 @@ namespace OPUS.Main
         #endregion
         #endregion
         #endregion
+
+        private void SetWindowState()
+        {
+            OpusSetting setting = new OpusSetting(false);
+            OPUS.General.GroupSetting mySettings = setting.GetSettingGroup(11000);
+
+            // A negative stored window state means this group has never been written for this
+            // computer, so the old per-user registry values are copied in once and saved. Later
+            // starts read the group directly.
+            if ((int)mySettings[ComputerSettings.WindowState].Value < 0)
+            {
+                ReadSettingsFromRegistry(setting, mySettings);
+            }
+
+            // Any stored state other than 0 (Normal) maximizes the window. SaveWindowState stores
+            // (int)FormWindowState, so Maximized (2) and Minimized (1) both come back maximized,
+            // and the saved pixel bounds are not used.
+            if ((int)mySettings[ComputerSettings.WindowState].Value != 0)
+            {
+                this.WindowState = FormWindowState.Maximized;
+                return;
+            }
+
+            // Manual start position is needed, or Windows Forms would ignore the DesktopBounds set
+            // below and place the window itself.
+            this.StartPosition = FormStartPosition.Manual;
+
+            int height = Convert.ToInt32(mySettings[ComputerSettings.PxHeight].Value);
+            int width = Convert.ToInt32(mySettings[ComputerSettings.PxWidth].Value);
+            int left = Convert.ToInt32(mySettings[ComputerSettings.PxLeft].Value);
+            int top = Convert.ToInt32(mySettings[ComputerSettings.PxTop].Value);
+
+            // All-zero bounds are what SaveWindowState writes when the window was not Normal. They
+            // are treated as "no saved position" rather than as an empty rectangle at the screen
+            // corner.
+            if (height == 0 && width == 0 && left == 0 && top == 0)
+            {
+                this.WindowState = FormWindowState.Maximized;
+                return;
+            }
+
+            // The bounds are applied only if they overlap the working area of some attached
+            // screen. For example, a window saved at left 2000 on a second monitor that is now
+            // unplugged intersects nothing and opens maximized instead.
+            Rectangle bounds = new Rectangle(left, top, width, height);
+            bool isOnScreen = false;
+            foreach (Screen screen in Screen.AllScreens)
+            {
+                if (screen.WorkingArea.IntersectsWith(bounds))
+                {
+                    isOnScreen = true;
+                    break;
+                }
+            }
+
+            if (!isOnScreen)
+            {
+                this.WindowState = FormWindowState.Maximized;
+                return;
+            }
+
+            // The state is set to Normal before the bounds are assigned, so the bounds apply to
+            // the restored window rather than to a maximized one.
+            this.WindowState = FormWindowState.Normal;
+            this.DesktopBounds = bounds;
+        }
+
+        /// <summary>
+        /// Stores the window state, plus the pixel bounds only when the window is Normal, in the
+        /// same setting group that SetWindowState reads at startup. For any other state the bounds
+        /// are zeroed, which SetWindowState reads as "maximize".
+        /// </summary>
+        private void SaveWindowState()
+        {
+            OpusSetting setting = new OpusSetting(false);
+            OPUS.General.GroupSetting mySettings = setting.GetSettingGroup(11000);
+
+            // Stored as the enum's integer value, and read back by SetWindowState as an int where
+            // only 0 (Normal) keeps the saved bounds.
+            mySettings[ComputerSettings.WindowState].Value = (int)this.WindowState;
+            if (this.WindowState == FormWindowState.Normal)
+            {
+                // DesktopBounds holds the real restored size and position only while the window is
+                // Normal, which is why the bounds are written only in this branch.
+                mySettings[ComputerSettings.PxHeight].Value = this.DesktopBounds.Height;
+                mySettings[ComputerSettings.PxWidth].Value = this.DesktopBounds.Width;
+                mySettings[ComputerSettings.PxTop].Value = this.DesktopBounds.Top;
+                mySettings[ComputerSettings.PxLeft].Value = this.DesktopBounds.Left;
+            }
+            else
+            {
+                mySettings[ComputerSettings.PxHeight].Value = 0;
+                mySettings[ComputerSettings.PxWidth].Value = 0;
+                mySettings[ComputerSettings.PxTop].Value = 0;
+                mySettings[ComputerSettings.PxLeft].Value = 0;
+            }
+
+            setting.SaveSettingGroup(mySettings);
+        }
+
+        /// <summary>
+        /// One-time move of the old per-user registry values into the setting group. Missing
+        /// integer keys default to "0", missing text keys to an empty string. int.Parse throws on a
+        /// non-numeric registry value, and that exception ends up in the catch of frmOPUS_Load,
+        /// which maximizes the window.
+        /// </summary>
+        private void ReadSettingsFromRegistry(OpusSetting setting, OPUS.General.GroupSetting mySettings)
+        {
+            // These five values decide window placement. They must be copied before SetWindowState
+            // continues, since it reads them from mySettings right after this call returns.
+            mySettings[ComputerSettings.WindowState].Value = ReadRegistryInt("Startup", "WindowState");
+            mySettings[ComputerSettings.PxHeight].Value = ReadRegistryInt("Startup", "PxHeight");
+            mySettings[ComputerSettings.PxWidth].Value = ReadRegistryInt("Startup", "PxWidth");
+            mySettings[ComputerSettings.PxTop].Value = ReadRegistryInt("Startup", "PxTop");
+            mySettings[ComputerSettings.PxLeft].Value = ReadRegistryInt("Startup", "PxLeft");
+
+            mySettings[ComputerSettings.AutoReaderPath].Value = OPUS.General.OpusRegistry.ReadCurrentUserAutoReader("FileInput", "Path", "");
+            mySettings[ComputerSettings.AutoReaderExtension].Value = OPUS.General.OpusRegistry.ReadCurrentUserAutoReader("FileInput", "Extension", "");
+            mySettings[ComputerSettings.AutoReaderReportType].Value = int.Parse(OPUS.General.OpusRegistry.ReadCurrentUserAutoReader("ReportSettings", "Type", "0"));
+
+            // Flags are stored in the registry as integers: 0 becomes false and any other number
+            // becomes true.
+            mySettings[ComputerSettings.KjOrtBetPlan].Value = ReadRegistryFlag("KjOrt", "BetPlan");
+            mySettings[ComputerSettings.KjOrtFaktura].Value = ReadRegistryFlag("KjOrt", "Faktura");
+            mySettings[ComputerSettings.KjOrtTermin1].Value = ReadRegistryFlag("KjOrt", "Termin1");
+
+            mySettings[ComputerSettings.TeknikerCustomerSSN].Value = ReadRegistryFlag("Tekniker", "CustomerSSN");
+            mySettings[ComputerSettings.TeknikerPasFDato].Value = ReadRegistryFlag("Tekniker", "PasFDato");
+            mySettings[ComputerSettings.TeknikerPasFTel].Value = ReadRegistryFlag("Tekniker", "PasFTel");
+            mySettings[ComputerSettings.TeknikerPasNavn].Value = ReadRegistryFlag("Tekniker", "PasNavn");
+
+            mySettings[ComputerSettings.CompanyTemplate].Value = ReadRegistryText("Environment", "CompanyTemplate");
+            mySettings[ComputerSettings.CardTemplate].Value = ReadRegistryText("Environment", "CardTemplate");
+            mySettings[ComputerSettings.UserCardsSeekField].Value = ReadRegistryInt("UserCards", "SeekField");
+            mySettings[ComputerSettings.DenTool].Value = ReadRegistryText("Environment", "DenTool");
+            mySettings[ComputerSettings.CTakt].Value = ReadRegistryText("Environment", "CTakt");
+            mySettings[ComputerSettings.CatLastSequenceNumber].Value = ReadRegistryInt("CAT", "LastSequenceNumber");
+            mySettings[ComputerSettings.DOFTransferFile].Value = ReadRegistryText("Environment", "DOFTransferFile");
+            mySettings[ComputerSettings.DanmarkTransferFile].Value = ReadRegistryText("Environment", "danmarkTransferFile");
+            mySettings[ComputerSettings.SETVRTransferFile].Value = ReadRegistryText("Environment", "SETVRTransferFile");
+
+            // Saving here gives WindowState a non-negative value, so this migration does not run
+            // again on the next start. The one exception is when the registry held a negative
+            // value.
+            setting.SaveSettingGroup(mySettings);
+
+            // Setting 9005/4 is filled from the registry only when it is still empty, so a value
+            // already stored in the setting is never overwritten.
+            if (setting.GetSetting(9005, (byte)4).ToString() == "")
+            {
+                setting.SaveSetting(9005, (byte)4, ReadRegistryText("Galbemex", "Window"));
+            }
+
+            // The periodontal chart settings are a separate setting group (12000) and are migrated
+            // in the same single pass.
+            ReadParodSettingsFromRegistry();
+        }
+
+        /// <summary>
+        /// Load order: user settings are upgraded first, then the window is placed, then the MDI
+        /// menu items are enabled. Any failure in these steps is swallowed, and the window simply
+        /// opens maximized so startup still completes.
+        /// </summary>
+        private void frmOPUS_Load(object sender, EventArgs e)
+        {
+            try
+            {
+                // On a test system the caption blinks, to tell it apart from a live one.
+                if (_objGlobal.App.TestSystem)
+                {
+                    this.BlinkingCaption = true;
+                }
+
+                LoadSettings();
+                SetWindowState();
+                EnableMdiMenuItems(true);
+            }
+            catch
+            {
+                this.WindowState = FormWindowState.Maximized;
+            }
+        }
+
+        /// <summary>
+        /// Each default here is what the chart uses when the registry has no such key, for example
+        /// RegisterSurface 4 and RegisterMethod 1.
+        /// </summary>
+        private void ReadParodSettingsFromRegistry()
+        {
+            OpusSetting setting = new OpusSetting(false);
+            OPUS.General.GroupSetting parodSettings = setting.GetSettingGroup(12000);
+
+            parodSettings[ParodSettings.Suppuration].Value = ReadParodFlag("Suppuration", false);
+            parodSettings[ParodSettings.SubCalculus].Value = ReadParodFlag("SubCalculus", false);
+            parodSettings[ParodSettings.SupraCalculus].Value = ReadParodFlag("SupraCalculus", false);
+            parodSettings[ParodSettings.ShowButtonPress].Value = ReadParodFlag("ShowButtonPress", false);
+            parodSettings[ParodSettings.ShowDifference].Value = ReadParodFlag("ShowDifference", true);
+            parodSettings[ParodSettings.ShowRed].Value = ReadParodFlag("ShowRed", false);
+            parodSettings[ParodSettings.ShowValue].Value = ReadParodFlag("ShowValue", true);
+            parodSettings[ParodSettings.ShowOneJaw].Value = ReadParodFlag("ShowOneJaw", false);
+            parodSettings[ParodSettings.ShowVisualDropsOfBlood].Value = ReadParodFlag("ShowVisualDropsOfBlood", true);
+            parodSettings[ParodSettings.AutomaticHalf].Value = ReadParodFlag("AutomaticHalf", true);
+            parodSettings[ParodSettings.DB].Value = ReadParodFlag("DB", true);
+            parodSettings[ParodSettings.B].Value = ReadParodFlag("B", true);
+            parodSettings[ParodSettings.MB].Value = ReadParodFlag("MB", true);
+            parodSettings[ParodSettings.DL].Value = ReadParodFlag("DL", true);
+            parodSettings[ParodSettings.L].Value = ReadParodFlag("L", true);
+            parodSettings[ParodSettings.ML].Value = ReadParodFlag("ML", true);
+            parodSettings[ParodSettings.Plaque].Value = ReadParodFlag("Plaque", false);
+            parodSettings[ParodSettings.Bleeding].Value = ReadParodFlag("Bleeding", true);
+            parodSettings[ParodSettings.Ret].Value = ReadParodFlag("Ret", false);
+            parodSettings[ParodSettings.Mob].Value = ReadParodFlag("Mob", false);
+            parodSettings[ParodSettings.Inv].Value = ReadParodFlag("Inv", false);
+            parodSettings[ParodSettings.AdvInv].Value = ReadParodFlag("AdvInv", false);
+            parodSettings[ParodSettings.PLIGI].Value = ReadParodFlag("PLIGI", false);
+            parodSettings[ParodSettings.Voxit].Value = ReadParodFlag("Voxit", false);
+
+            parodSettings[ParodSettings.Scalestart].Value = ReadParodInt("Scalestart", "0");
+            parodSettings[ParodSettings.RegisterSurface].Value = ReadParodInt("RegisterSurface", "4");
+            parodSettings[ParodSettings.RegisterMethod].Value = ReadParodInt("RegisterMethod", "1");
+
+            parodSettings[ParodSettings.NumbersChartBackColour].Value = ReadParodColour("NumbersChartBackColour", SystemColors.ScrollBar);
+            parodSettings[ParodSettings.NumbersChartBackColourCells].Value = ReadParodColour("NumbersChartBackColourCells", Color.White);
+            parodSettings[ParodSettings.NumbersChartTextColour].Value = ReadParodColour("NumbersChartTextColour", Color.Black);
+            parodSettings[ParodSettings.BarChartBackColour].Value = ReadParodColour("BarChartBackColour", SystemColors.ScrollBar);
+            parodSettings[ParodSettings.BarChartBackColourCells].Value = ReadParodColour("BarChartBackColourCells", Color.White);
+            parodSettings[ParodSettings.BarChartTextColour].Value = ReadParodColour("BarChartTextColour", Color.Black);
+            parodSettings[ParodSettings.ToothHistoryBackColour].Value = ReadParodColour("ToothHistoryBackColour", SystemColors.ScrollBar);
+            parodSettings[ParodSettings.ToothHistoryBackColourCells].Value = ReadParodColour("ToothHistoryBackColourCells", Color.White);
+            parodSettings[ParodSettings.ToothHistoryTextColour].Value = ReadParodColour("ToothHistoryTextColour", Color.Black);
+
+            // This key is read with an empty section name, unlike the other Parod keys.
+            parodSettings[ParodSettings.VisDialog].Value = OPUS.General.OpusRegistry.ReadCurrentUserAutoReader("", "VisDialog", "True");
+            parodSettings[ParodSettings.PreDefShow].Value = OPUS.General.OpusRegistry.ReadCurrentUser("PreDef", "Show", "0");
+
+            setting.SaveSettingGroup(parodSettings);
+        }
     }
 
 }

@@ -573,6 +573,7 @@ namespace OPUS.Main
             this.MainMenuStrip = this.mainMenu1;
             this.Name = "frmOPUS";
             this.Text = "OPUS";
+            this.Load += new System.EventHandler(this.frmOPUS_Load);
             this.MdiChildActivate += new System.EventHandler(this.frmOpus_MdiChildActivate);
             ((System.ComponentModel.ISupportInitialize)(this.errorProvider)).EndInit();
             this.mainMenu1.ResumeLayout(false);

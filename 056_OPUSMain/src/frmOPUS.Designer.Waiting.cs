@@ -457,8 +457,6 @@ namespace OPUS.Main
             this.maximizeToolStripMenuItem.Click += new System.EventHandler(this.maximizeToolStripMenuItem_Click);
             // line 589
             this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmOPUS_FormClosing);
-            // line 590
-            this.Load += new System.EventHandler(this.frmOPUS_Load);
             // line 592
             this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             // line 593
