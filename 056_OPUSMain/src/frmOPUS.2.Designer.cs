@@ -486,6 +486,7 @@ namespace OPUS.Main
             this.mnuCloseOpenWindows.ShortcutKeys = System.Windows.Forms.Keys.F11;
             this.mnuCloseOpenWindows.Size = new System.Drawing.Size(216, 22);
             this.mnuCloseOpenWindows.Text = "Close open windows";
+            this.mnuCloseOpenWindows.Click += new System.EventHandler(this.mnuCloseOpenWindows_Click);
             // mnuLogOut
             this.mnuLogOut.Name = "mnuLogOut";
             this.mnuLogOut.ShortcutKeys = System.Windows.Forms.Keys.F12;

@@ -1164,6 +1164,7 @@ namespace OPUS.Main
             this.mnuArrivalRegister.Size = new Size(239, 22);
             this.mnuArrivalRegister.Text = "Arrival Register";
             this.mnuArrivalRegister.Visible = false;
+            this.mnuArrivalRegister.Click += new System.EventHandler(mnuArrivalRegister_Click);
             //
             // mnuDistrikt
             //

@@ -15,8 +15,6 @@ namespace OPUS.Main
             this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 479
             this.mnuSelectEmployee.Click += new System.EventHandler(this.mnuSelectEmployee_Click);
-            // line 491
-            this.mnuCloseOpenWindows.Click += new System.EventHandler(this.mnuCloseOpenWindows_Click);
             // line 497
             this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
             // line 503
@@ -408,8 +406,6 @@ namespace OPUS.Main
             this.mnuLicense.Click += new System.EventHandler(mnuLicense_Click);
             // line 1297
             this.mnuExternalServicesDatabase.Click += new System.EventHandler(mnuExternalServicesDatabase_Click);
-            // line 1305
-            this.mnuArrivalRegister.Click += new System.EventHandler(mnuArrivalRegister_Click);
             // line 1326
             this.mnuAccessionNumber.Click += new System.EventHandler(mnuAccessionNumber_Click);
             // line 1333

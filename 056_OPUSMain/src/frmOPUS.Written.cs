@@ -127,6 +127,7 @@ namespace OPUS.Main
             SetUp(this.mnuEmailSettings, "mnuEmailSettings", "E-mail settings");
             SetUp(this.mnuExternalServicesThisProvider, "mnuExternalServicesThisProvider", "External services");
             SetUp(this.mnuArrivalRegister2, "mnuArrivalRegister2", "Arrival register");
+            this.mnuArrivalRegister2.Click += new EventHandler(this.mnuArrivalRegister2_Click);
 
             // menuThisWorkstation
             this.menuThisWorkstation.DropDownItems.AddRange(new ToolStripItem[] {
@@ -248,6 +249,45 @@ namespace OPUS.Main
             this.cmdBusiness.Name = "cmdBusiness";
             this.cboEmployee.Name = "cboEmployee";
             this.contextMenu1.Name = "contextMenu1";
+        }
+
+        /// <summary>
+        /// Opens the arrival register's settings (046's frmSettings) modally: mode 0 (Options - all providers) edits
+        /// setting group 6000, mode 1 (Options - active provider) group 6001.
+        /// </summary>
+        private void OpenArrivalRegister(object sender, EventArgs e, int mode)
+        {
+            try
+            {
+                this.Refresh();
+
+                using (OpusArrivalRegister.frmSettings frm = new OpusArrivalRegister.frmSettings(mode))
+                {
+                    frm.ShowDialog(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// File - Close open windows: closes every window open inside the main window.
+        /// </summary>
+        private void mnuCloseOpenWindows_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                foreach (Form child in this.MdiChildren)
+                {
+                    child.Close();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
         }
 
         private static void SetUp(ToolStripMenuItem item, string name, string text)

@@ -313,17 +313,7 @@ namespace OPUS.Main
             OpenToolsDentiGroup();
         }
 
-        // waits for: The name 'OpenArrivalRegister' does not exist in the current context
-        private void mnuArrivalRegister_Click(object sender, EventArgs e)
-        {
-            OpenArrivalRegister(sender, e, 0);
-        }
 
-        // waits for: The name 'OpenArrivalRegister' does not exist in the current context
-        private void mnuArrivalRegister2_Click(object sender, EventArgs e)
-        {
-            OpenArrivalRegister(sender, e, 1);
-        }
 
         // waits for: The name 'OpenWaitingListStatistics' does not exist in the current context
         private void mnuAbsenteeCanceled_Click(System.Object sender, System.EventArgs e)

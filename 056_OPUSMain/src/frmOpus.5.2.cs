@@ -514,5 +514,15 @@ namespace OPUS.Main
 
             }
         }
+
+        private void mnuArrivalRegister_Click(object sender, EventArgs e)
+        {
+            OpenArrivalRegister(sender, e, 0);
+        }
+
+        private void mnuArrivalRegister2_Click(object sender, EventArgs e)
+        {
+            OpenArrivalRegister(sender, e, 1);
+        }
     }
 }
