@@ -1260,5 +1260,12 @@ namespace OPUS.Main
             this.DetachAttachDatabase();
         }
 
+        // waits for: OpenMunicipalityTypeSupport above (frmMunicipalityTypeSupport stands nowhere); joined from the renamed copy
+        // RALLAVIK/Main/frmRALLAVIK.cs, the only member that copy adds to frmOPUS (no designer piece creates mnuMunicipalityTypeSupport yet)
+        private void mnuMunicipalityTypeSupport_Click(object sender, EventArgs e)
+        {
+            OpenMunicipalityTypeSupport();
+        }
+
     }
 }
