@@ -80,6 +80,9 @@ namespace OPUS.Main
         BOOKING_DELETED = 75,
         ReadAction = 76,
         E9908_PatientRecallPrintCode6_7 = 77,
-        PivotReportPrint = 78
+        PivotReportPrint = 78,
+        // Written from 056's SfmHelper (a health declaration confirmed or invalidated): new.
+        DentalHealthDeclarationOk = 79,
+        DentalHealthDeclarationInvalidated = 80
     }
 }

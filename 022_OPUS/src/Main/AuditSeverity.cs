@@ -19,6 +19,8 @@ namespace OPUS.Main
         Critical = 14,
         AUDIT = 15,
         INFORMATION = 16,
-        SuperUserInfo = 17
+        SuperUserInfo = 17,
+        // Written from 056's SfmHelper: LOW is Low.
+        LOW = Low
     }
 }

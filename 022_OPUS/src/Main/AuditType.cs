@@ -36,6 +36,8 @@ namespace OPUS.Main
         Select = 29,
         REMOVE = 30,
         ReadRow = 31,
-        PatientAudit = 32
+        PatientAudit = 32,
+        // Written from 056's SfmHelper (health-declaration audit record): new.
+        Execute = 33
     }
 }
