@@ -2,7 +2,7 @@ using OPUS.Global;
 using OPUS.BusinessLogic.Controllers;
 using Rallavik.DentalInfoIntegration.Server;
 using OPUS.BusinessLogic.Entities;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.Global;
 using OPUS.BusinessLogic.Controllers;
 using System.IO;
