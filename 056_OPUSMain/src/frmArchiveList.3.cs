@@ -6,7 +6,6 @@ using System.Windows.Forms;
 using Infragistics.Win;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.UI.General;
-using Opus.Helfo.Interfaces;
 
 #endregion
 

@@ -13,7 +13,6 @@ using OPUS.UI.Dental;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Scheduler;
-using OPUS.UI.Wpf;
 
 namespace OPUS.Main {
     public partial class frmArchiveList : frmBase {

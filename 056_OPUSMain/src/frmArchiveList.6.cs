@@ -13,7 +13,6 @@ using System.Linq;
 using Rallavik.UI.Wpf;
 using log4net;
 using ADOX;
-using Opus.Helfo;
 
 using OPUS;
 using OPUS.Global;
@@ -21,13 +20,10 @@ using OPUS.BusinessLogic;
 using OPUS.UI.Main;
 using OPUS.UI.General;
 using OPUS.General;
-using OPUS.Opus_KRR;
 using OPUS.UI.Dental;
 using OPUS.UI.Scheduler;
-using Rallavik.UI.Dbtool;
 using Rallavik.SFM;
 using OPUS.PayTerminals;
-using OPUS.EPrescription.Finnish;
 
 namespace OPUS.Main
 {

@@ -8,21 +8,16 @@ using Infragistics.Win;
 using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win.UltraWinTabControl;
 using log4net;
-using OPUS.Ballast;
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Helpers;
-using OPUS.BusinessLogic.Services;
 using OPUS.Data;
 using OPUS.Data.Main;
 using OPUS.Global;
-using OPUS.KeyPort;
-using OPUS.Resources;
 using OPUS.UI.Dental;
 using OPUS.UI.General;
 using OPUS.UI.General.Properties;
 using OPUS.UI.Main;
-using OPUS.UI.Wpf.ExamRegistration;
 using OpusArrivalRegister;
 
 namespace OPUS.Main

@@ -2,7 +2,7 @@ namespace OPUS.Main {
     using Infragistics.Win.UltraWinGrid;
     using OPUS.BusinessLogic.DA;
     using OPUS.BusinessLogic.EventArg.OpenView;
-    using OPUS.BusinessLogic.Facade;
+    using static OPUS.BusinessLogic.Facade;
     using OPUS.Data.Main;
     using OPUS.Global;
     using OPUS.UI.General;

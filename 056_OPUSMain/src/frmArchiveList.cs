@@ -13,19 +13,10 @@ using System.Windows.Forms;
 using Infragistics.Win;
 using Infragistics.Win.UltraWinGrid;
 using Rallavik.DentalInfoIntegration.Server;
-using Rallavik.ERecept.Entity;
-using OPUS.ERecept.Process;
-using Opus.GalbemexLink;
-using Opus.GalbemexLink.Entity;
-using OPUS.ERecept.Process.vs;
 using OPUS.Main.Properties;
 using OPUS.PayTerminals;
-using OPUS.Types;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.BaseClass;
-using OPUS.BusinessLogic.Common;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.Workflows;
 using OPUS.Global;
 using OPUS.UI.General;
 using OPUS.UI.Main;
@@ -33,9 +24,7 @@ using System.Linq;
 using log4net;
 
 
-using Rallavik.DentalInfoIntegration.Server.Entity;
 using Microsoft.VisualBasic;
-using Rallavik.ERecept.Finnish.Entity;
 using System.Security.Cryptography.X509Certificates;
 
 #endregion
