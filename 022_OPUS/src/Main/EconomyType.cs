@@ -41,6 +41,9 @@ namespace OPUS.Main
         // 039's frmMain (and frmRegistrera's ekBeställning, the booking economy) use it; stands nowhere; value new.
         Booking = 31,
         // 039's frmRegistervård (the account types the owner may choose); stands nowhere; value new.
-        CompanyOwner = 32
+        CompanyOwner = 32,
+        // Added for 056's frmOPUS.Translate (economy button): NoEconomy is None; Classic (the classic economy module) new.
+        NoEconomy = None,
+        Classic = 33
     }
 }

@@ -196,7 +196,11 @@ namespace OPUS.Main
         University = 1,
         Military = 2,
         Shop = 4,
-        StandAlone = 8
+        StandAlone = 8,
+        // Written from 056's frmOPUS (Translate, SetPermissions): UniversityApp is University; SkuespillerEngine an
+        // unused bit, new.
+        UniversityApp = University,
+        SkuespillerEngine = 16
     }
 
     [Serializable]
@@ -325,7 +329,12 @@ namespace OPUS.Main
         // OpusDBPredef gives ExecutePerm entities the default mask 0x20, Yes; their permission types are the *_Yes ones).
         Execute = Yes,
         // Read by 006 frmCustomer: activating/deactivating a home customer, a right of its own; unused bit, new.
-        Active = 16384
+        Active = 16384,
+        // Written from 056's frmOPUS SetPermissions (and 032, 018, 055): Edit is the right to modify; Print is a right of its own, an unused bit, new.
+        Edit = Modify,
+        Print = 32768,
+        // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
+        New = Create
     }
 
     [Serializable]
