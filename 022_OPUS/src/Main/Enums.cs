@@ -332,7 +332,7 @@ namespace OPUS.Main
         Active = 16384,
         // Written from 056's frmOPUS SetPermissions (and 032, 018, 055): Edit is the right to modify; Print is a right of its own, an unused bit, new.
         Edit = Modify,
-        Print = 32768,
+        Print = -32768, // the top bit of the short
         // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
         New = Create
     }
