@@ -8,7 +8,7 @@ using OPUS.Global;
 using OPUS.UI.Dental.Health;
 
 namespace OPUS.UI.Dental {
-	public class UIDental : UI.General.BaseUI {
+	public partial class UIDental : UI.General.BaseUI {
 
 		public UIDental()
 			: base() {
@@ -95,23 +95,7 @@ namespace OPUS.UI.Dental {
 			}
 		}
 
-		public void PrintHealthHistoryByPatientID(int actorID)
-		{
-            frmHealth frm = new frmHealth(actorID);
-            // Prints the history without showing the form.
-            frm.printAll();
-		}
 
-		public void OpenInitialBalance(Form mdiParent, OPUS.Main.BalanceLoadType loadType) {
-			if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient)) {
-				(new OPUS.Original.Service()).OpenInitialBalance(mdiParent, (short)loadType);
-			}
-		}
 
-		public void OpenInitialBalance(Form mdiParent, OPUS.Main.BalanceLoadType loadType, DateTime invoiceDueDate) {
-			if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient)) {
-				(new OPUS.Original.Service()).OpenInitialBalance(mdiParent, (short)loadType, invoiceDueDate);
-			}
-		}
 	}
 }

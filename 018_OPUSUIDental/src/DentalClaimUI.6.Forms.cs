@@ -1,0 +1,147 @@
+// Members moved unchanged out of DentalClaimUI.6.cs that open FK claim screens: frmSeTVR2008Conditions, frmSeTVR2008ToothPosition,
+// frmCertificate, frmCertificateList and frmDentalCareContract stand nowhere (not in the first commit); frmTVR2008List,
+// frmSubscription2008List, frmSePreDefDentalContract, frmSeFKPatientActor and frmTVR2008 (its 3-argument constructor) are left out of 018.
+using System;
+using System.Data;
+using System.Collections.Generic;
+using System.Windows.Forms;
+using System.Drawing;
+using OPUS.Global;
+using OPUS.Original;
+using OPUS.General;
+using OPUS.BusinessLogic;
+using OPUS.Data.Main;
+using OPUS.DataAccess.Dental;
+using OPUS.UI.General;
+using OPUS.Main;
+
+namespace OPUS.UI.Dental
+{
+	public partial class UISeTVR2008 : BaseUI
+    {
+		public void OpenFKPatientActor(Form senderForm, int actorID)
+		{
+			frmSeFKPatientActor fspa=new frmSeFKPatientActor(actorID);
+			fspa.ShowDialog(senderForm);
+		}
+
+		public DialogResult OpenTVR2008(List<OpusTVR2008ClassType> jrID, PatientHandler patientHandler, OPUS.Main.FKClaimMode claimMode)
+		{
+			// If the first entry already has a claim message, that claim alone is opened and the
+			// rest are ignored. Otherwise a new claim is built from all record IDs. An empty list
+			// returns Cancel.
+			if (jrID.Count > 0)
+			{
+				OpusTVR2008ClassType first = jrID[0];
+				if (first.SeClaimMessageID != 0)
+					return OpenTVR2008(first.SeClaimMessageID, patientHandler, claimMode);
+				else
+				{
+					List<int> recordIDlist = new List<int>();
+					foreach (OpusTVR2008ClassType tp in jrID)
+						recordIDlist.Add(tp.RecordID);
+
+					frmTVR2008 f = new frmTVR2008(recordIDlist, patientHandler, claimMode);
+					return f.ShowDialog();
+				}
+			}
+			return DialogResult.Cancel;
+		}
+
+        public OpusDialogResult OpenSeDentalCareContract(int businessID, int patientID)
+        {
+            frmDentalCareContract f = new frmDentalCareContract(businessID, patientID);
+            f.ShowDialog();
+
+            // Only OK carries the contract values. Cancel returns -1 as the predefined contract
+            // ID.
+            if (f.DialogResult == DialogResult.OK)
+                return new OpusDialogResult(DialogResult.OK, f.SePreDefDentalCareContractID, f.ATB1, f.ATB2, f.StartDate, f.Diagnosis, f.STB, f.STBCause);
+            else
+                return new OpusDialogResult(DialogResult.Cancel, -1);
+        }		
+
+        public DialogResult OpenDentalCareContract2008List(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
+        {
+            frmSubscription2008List dcc = new frmSubscription2008List();
+            return dcc.ShowDialog();
+        }
+
+		public DialogResult OpenTVR2008(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
+		{
+			frmTVR2008 tvr = new frmTVR2008(tvrID, patientHandler, claimMode);
+			return tvr.ShowDialog();
+		}
+
+		public DialogResult OpenTVR2008(Form mdiparent, int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
+		{
+			Form tvr = new frmTVR2008(tvrID, patientHandler, claimMode);
+			tvr.MdiParent  = mdiparent;
+			return tvr.ShowDialog();
+		}
+
+		/// <summary>
+		/// Open dialog to create pre defined dental contracts.
+		/// </summary>
+		public void OpenPreDefDentalContract(){
+			frmSePreDefDentalContract predefdc = new frmSePreDefDentalContract();
+			predefdc.Show();
+		}
+
+        public Form GetDentalCareContract2008ListForm()
+		{
+			return new frmSubscription2008List();
+		}
+
+		public Form GetTVRListForm(bool isStatisticalVisitMode = false, string clinicID = "", bool isStartedFromElderix = false)
+		{
+			frmTVR2008List tvrList = null;
+			// clinicID is used only in statistical visit mode.
+			if (isStatisticalVisitMode)
+				tvrList = new frmTVR2008List(clinicID);
+			else
+				tvrList = new frmTVR2008List();
+			tvrList.IsStartedFromElderix = isStartedFromElderix;
+			return tvrList;
+		}
+
+		public void OpenTVR2008List(Form mdiparent)
+		{
+			frmTVR2008List tvrlst = new frmTVR2008List();
+			tvrlst.MdiParent = mdiparent;
+			tvrlst.Show();
+			
+		}
+
+		public void OpenCertificateList(Form parentForm)
+		{
+			// Measurement is paused while the modal list is open, so time spent in the dialog is
+			// not measured.
+			PerformanceLogger.Instance.PauseMeasurement();
+			frmCertificateList tvr = new frmCertificateList();
+			tvr.ShowDialog();
+			PerformanceLogger.Instance.ResumeMeasurement();
+		}
+
+		public void OpenCertificate(Form parentForm)
+		{
+			frmCertificate tvr=new frmCertificate();
+			tvr.ShowDialog();
+		}
+
+		public DataTable OpenSeTVR2008ToothPosition(DataTable dt)
+		{
+			DataTable returnDataTable=dt;
+			frmSeTVR2008ToothPosition tvr=new frmSeTVR2008ToothPosition(dt);
+			returnDataTable=tvr.DtTeeth;
+			tvr.ShowDialog();
+			return returnDataTable;
+		}
+
+		public void OpenSeTVR2008Conditions(Form parentForm, string conditionText)
+		{
+			frmSeTVR2008Conditions tvr=new frmSeTVR2008Conditions(conditionText);
+			tvr.ShowDialog();
+		}
+    }
+}

@@ -1,0 +1,22 @@
+// Member moved unchanged out of UIDental.cs: it prints the health history through frmHealth (Health/), which is left out of 018.
+using System;
+using System.Collections;
+using System.Data;
+using System.Windows.Forms;
+using OPUS.BusinessLogic.Migrated.OPUS.Data.Dental;
+using OPUS.Data.Main;
+using OPUS.Global;
+using OPUS.UI.Dental.Health;
+
+namespace OPUS.UI.Dental
+{
+	public partial class UIDental : UI.General.BaseUI
+    {
+		public void PrintHealthHistoryByPatientID(int actorID)
+		{
+            frmHealth frm = new frmHealth(actorID);
+            // Prints the history without showing the form.
+            frm.printAll();
+		}
+    }
+}
