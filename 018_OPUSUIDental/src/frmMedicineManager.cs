@@ -487,15 +487,15 @@ namespace OPUS.UI.Dental
 			permissionProvider.SetEntity(cmdNew, Entity.MEDICINE_BUTTONS_NEW);
 			// New and Save share one entity. New needs only read rights, but Save needs create
 			// rights, so a read-only user can open the editor and still cannot save.
-			permissionProvider.SetPermission(cmdNew, Permission.READ);
+			permissionProvider.SetPermission(cmdNew, Permission.Read);
 			permissionProvider.SetState(cmdNew, true);
 
 			permissionProvider.SetEntity(cmdSave, Entity.MEDICINE_BUTTONS_NEW);
-			permissionProvider.SetPermission(cmdSave, Permission.CREATE);
+			permissionProvider.SetPermission(cmdSave, Permission.Create);
 			permissionProvider.SetState(cmdSave, false);
 
 			permissionProvider.SetEntity(cmdDelete, Entity.MEDICINE_BUTTONS_NEW);
-			permissionProvider.SetPermission(cmdDelete, Permission.DELETE);
+			permissionProvider.SetPermission(cmdDelete, Permission.Delete);
 			permissionProvider.SetState(cmdDelete, true);
 		}
 		#endregion
