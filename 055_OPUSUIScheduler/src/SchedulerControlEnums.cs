@@ -1,0 +1,107 @@
+// Written from their callers: the appointment grid's own enums, which stand nowhere in the first commit.
+// eTimeUnit's values are the row lengths in minutes (Cell.Minute multiplies the row number by them); the other values
+// are new (the grid and its menus only compare them and keep them in menu tags) and numbered in the order the callers
+// list their members.
+namespace OPUS.UI.Scheduler
+{
+    public enum eTimeUnit
+    {
+        minute = 1,
+        minutes05 = 5,
+        minutes10 = 10,
+        minutes15 = 15,
+        minutes30 = 30
+    }
+
+    public enum eDrawingStyle
+    {
+        dsNormal,
+        dsSolid,
+        dsChess,
+        dsDottedLine,
+        dsGrayTransparent
+    }
+
+    public enum eRowHeight
+    {
+        heightAuto,
+        height1,
+        height2,
+        height3,
+        height4,
+        height5,
+        height6,
+        height7,
+        height8,
+        height9,
+        height10
+    }
+
+    public enum eDateHeaderType
+    {
+        None,
+        NoHeader,
+        Date,
+        Day,
+        Off,
+        NonDisplayable
+    }
+
+    public enum eBookingsType
+    {
+        Booking,
+        PreBlock,
+        WorkingHour,
+        ScheduleBookings
+    }
+
+    public enum eScrollDirection
+    {
+        Up,
+        Down
+    }
+
+    public enum eScroll
+    {
+        SmallChange,
+        MediumChange,
+        LargeChange
+    }
+
+    public enum ePrintOptions
+    {
+        PrintCurrentView,
+        PrintSelectedDay
+    }
+
+    public enum DragType
+    {
+        dtNone,
+        dtBooking,
+        dtOutsideBooking,
+        dtSizeN,
+        dtSizeS
+    }
+}
+
+namespace OPUS.UI.Scheduler
+{
+    // Written from its callers: the role of a booking period's employee (frmBooking's pride combos, OPUSColours'
+    // period colours) and the free-time search's wish for a slot (busy, mustHave, preffered, secondTime ...).
+    // The values are new: no SQL or seed data of the first commit names them.
+    public enum ePride
+    {
+        None = 0,
+        Dentist = 1,
+        Helper = 2,
+        Provider1 = 3,
+        Provider2 = 4,
+        Free1 = 5,
+        Free2 = 6,
+        busy = 7,
+        mustHave = 8,
+        preffered = 9,
+        secondTime = 10,
+        PrefferedAsSecondTime = 11
+    }
+}
