@@ -131,7 +131,15 @@ namespace OPUS.Main
         UnitedKingdom = 0x0080,
         // Names that 068's frmDatabaseManager leaves out of its country list: no country and all countries.
         Undefined = None,
-        AllCountries = General
+        AllCountries = General,
+        // Short names that 049's Application (and 006, 032, 055) read: the same countries.
+        NO = Norway,
+        UK = UnitedKingdom,
+        FI = Finland,
+        // India and Russia (049's Application.Utg1 gives them codes 8 and 9): no value in the first commit, new bits
+        // that no OpusBuild flag uses.
+        IN = 0x400000,
+        RU = 0x800000
     }
 
     [Serializable]
@@ -146,6 +154,8 @@ namespace OPUS.Main
     public enum InvoicePaymReceiver
     {
         OpusNull = -1,
+        // 049's Worker starts with NaN, the "no value" of OpusNull.
+        NaN = OpusNull,
         OpusNone = 0,
         OpusComp = 1,
         OpusOrg = 2
@@ -172,7 +182,11 @@ namespace OPUS.Main
         // Types that 070 compares the licence's application type with (OpusUpdate.7.3, OpusConvert.4); the first
         // commit gives them no value: theirs are new.
         UAD = 7,
-        Familiy = 8
+        Familiy = 8,
+        // Edition versions that 049's Application.Utg1 tells apart (V1 gives edition 1/5, V2 edition 2/6); no value
+        // in the first commit: new.
+        V1 = 9,
+        V2 = 10
     }
 
     [Serializable]
@@ -183,7 +197,10 @@ namespace OPUS.Main
         University = 1,
         Military = 2,
         Shop = 4,
-        StandAlone = 8
+        StandAlone = 8,
+        // Minor types that 049's Application.Utg2 asks for; no value in the first commit: new bits.
+        ConnectOpus = 16,
+        Practica = 32
     }
 
     [Serializable]
@@ -305,7 +322,9 @@ namespace OPUS.Main
         // (NotSet); Permission_to_access and Admin are rights of their own, unused bits, new.
         None = NotSet,
         Permission_to_access = 4096,
-        Admin = 8192
+        Admin = 8192,
+        // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
+        Update = Modify
     }
 
     [Serializable]

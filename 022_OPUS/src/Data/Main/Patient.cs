@@ -403,6 +403,113 @@ namespace OPUS.Data.Main
                 return (String)drActor["InsuranceCompany"];
             }
         }
+        // Written from 049's Patient wrapper (PasFreePrescriptionCardNo, PasFKDatoEnd, GreenCard, CertificateNr,
+        // PreliminaryAssessmentNr, LastSubscriptionRisk, HasExtraNumber, Country): columns of the patient views
+        // (070's OpusSP/OpusViews), read and set like the ones above.
+        public string FreePrescriptionCardNo
+        {
+            get
+            {
+                if (drActor == null)
+                    return "";
+                return OpusConvertDBNull.NullToString(drActor["FreePrescriptionCardNo"]);
+            }
+            set
+            {
+                drActor["FreePrescriptionCardNo"] = value;
+            }
+        }
+        public DateTime FreePrescriptionCardDateEnd
+        {
+            get
+            {
+                if (drActor == null)
+                    return new DateTime();
+                return OpusConvertDBNull.NullToDate(drActor["FreePrescriptionCardDateEnd"]);
+            }
+            set
+            {
+                drActor["FreePrescriptionCardDateEnd"] = value;
+            }
+        }
+        public string GreenCard
+        {
+            get
+            {
+                if (drActor == null)
+                    return "";
+                return OpusConvertDBNull.NullToString(drActor["GreenCard"]);
+            }
+            set
+            {
+                drActor["GreenCard"] = value;
+            }
+        }
+        public string CertificateNr
+        {
+            get
+            {
+                if (drActor == null)
+                    return "";
+                return OpusConvertDBNull.NullToString(drActor["CertificateNr"]);
+            }
+            set
+            {
+                drActor["CertificateNr"] = value;
+            }
+        }
+        public string PreliminaryAssessmentNr
+        {
+            get
+            {
+                if (drActor == null)
+                    return "";
+                return OpusConvertDBNull.NullToString(drActor["PreliminaryAssessmentNr"]);
+            }
+            set
+            {
+                drActor["PreliminaryAssessmentNr"] = value;
+            }
+        }
+        public short LastSubscriptionRisk
+        {
+            get
+            {
+                if (drActor == null)
+                    return 0;
+                return OpusConvertDBNull.NullToShort(drActor["LastSubscriptionRisk"]);
+            }
+            set
+            {
+                drActor["LastSubscriptionRisk"] = value;
+            }
+        }
+        public bool HasSamordNumber
+        {
+            get
+            {
+                if (drActor == null)
+                    return false;
+                return OpusConvertDBNull.NullToBool(drActor["HasSamordNumber"]);
+            }
+            set
+            {
+                drActor["HasSamordNumber"] = value;
+            }
+        }
+        public string CountryCode
+        {
+            get
+            {
+                if (drActor == null)
+                    return "";
+                return OpusConvertDBNull.NullToString(drActor["CountryCode"]);
+            }
+            set
+            {
+                drActor["CountryCode"] = value;
+            }
+        }
         #endregion
 
         /// <summary>
