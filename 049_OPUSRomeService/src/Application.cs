@@ -153,7 +153,7 @@ namespace OPUS.Rome.Service
                 // call.
                 vRegnskap = 0;
 
-                if (this.App.Permission.HasAccess(Entity.AVTALE_REFERANSENUMMER, Permission.UPDATE))
+                if (this.App.Permission.HasAccess(Entity.AVTALE_REFERANSENUMMER, Permission.Update))
                     vRegnskap = 6;
                 else
                 {
@@ -266,7 +266,7 @@ namespace OPUS.Rome.Service
             get
             {
                 bCTakt = false;
-                if (App.Permission.HasAccess(Entity.CTAKT, Permission.UPDATE))
+                if (App.Permission.HasAccess(Entity.CTAKT, Permission.Update))
                     bCTakt = true;
 
                 return bCTakt;
@@ -278,7 +278,7 @@ namespace OPUS.Rome.Service
             get
             {
                 bAnnouncement = false;
-                if (App.Permission.HasAccess(Entity.NASJONAL_IDENTITET, Permission.UPDATE))
+                if (App.Permission.HasAccess(Entity.NASJONAL_IDENTITET, Permission.Update))
                     bAnnouncement = true;
 
                 return bAnnouncement;
@@ -290,7 +290,7 @@ namespace OPUS.Rome.Service
             get
             {
                 bSearchMaster = false;
-                if (App.Permission.HasAccess(Entity.PERSONALISERING, Permission.UPDATE))
+                if (App.Permission.HasAccess(Entity.PERSONALISERING, Permission.Update))
                     bSearchMaster = true;
 
                 return bSearchMaster;
@@ -303,7 +303,7 @@ namespace OPUS.Rome.Service
             get
             {
                 bConnectToNavet = false;
-                if(App.Permission.HasAccess(Entity.VILKAR_VARDER_TAKST, Permission.UPDATE))
+                if(App.Permission.HasAccess(Entity.VILKAR_VARDER_TAKST, Permission.Update))
                     bConnectToNavet = true;
                 return bConnectToNavet;
             }

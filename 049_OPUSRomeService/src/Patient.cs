@@ -12,7 +12,7 @@ namespace OPUS.Rome.Service
     /// globally active at that moment, and with the private mode it follows the handler last set by
     /// Load.
     /// </summary>
-    public class Patient
+    public partial class Patient
     {
         private DateTime vPasFKDato, vPasFKDatoEnd;
         private string vPasFKNr  = "", vPasFreePrescriptionCardNo = "", vPasGreenCard = "", 
@@ -785,7 +785,7 @@ namespace OPUS.Rome.Service
             OPUS.Data.Main.Patient p = Actor as OPUS.Data.Main.Patient;
             if (p != null)
             {
-                return p.GetHealthGroup(compareDate);
+                return p.GetHealthGroup(compareDate, OpusGlobal.Instance().App.MajorType == OPUS.Main.MajorApplicationType.PublicSector);
             }
             return "";
         }
@@ -806,15 +806,6 @@ namespace OPUS.Rome.Service
             {
                 ((PatientHandlerBase)ActorHandler).UpdatePatientClass(patientClass);
             }
-        }
-
-        public void UpdatePatientSubscription(int subscriptionID) 
-        {
-            OPUS.Data.Main.Patient p = Actor as OPUS.Data.Main.Patient; 
-            if (p != null) 
-            { 
-                ((PatientHandlerBase)ActorHandler).UpdatePatientSubscription(subscriptionID);
-            } 
         }
 
         public void UpdateBoxNumber(string boxNo)
