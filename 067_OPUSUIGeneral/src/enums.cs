@@ -138,7 +138,11 @@ namespace OPUS.UI.General
 		GatheredInvoice,
 		RecallCard,
         TVR,
-        NameLabel
+        NameLabel,
+        // Print types that 007 passes (modCAT's 80 mm receipt printer, Service's Drabevik print); no value in the
+        // first commit: new, following NameLabel.
+        ThermalKvitteringsskriver80mm,
+        PRINTTYPE_DRABEVIK
 	}
 
 	/// <summary>

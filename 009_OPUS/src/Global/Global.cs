@@ -30,7 +30,9 @@ namespace OPUS.Global
     public enum SearchType
     {
         Standard = 0,
-        Henvisning = 1
+        Henvisning = 1,
+        // The name that 007's UpgradeSupport/MainOpus, 006 and 032's frmSearch use for the standard search.
+        Normal = Standard
     }
 
     public enum enumCustomerChangedType

@@ -4,6 +4,8 @@ namespace OPUS.General
     public enum OpusExceptionSubType
     {
         Unknown = 0,
+        // 007's ErrMod reports a general error with no sub type under this name.
+        None = Unknown,
         DataNotFound = 1,
         FKTVR2008 = 2,
         BusinessForEmployeeIsNotSet = 3,

@@ -690,6 +690,13 @@ namespace OPUS.Main
         StudentJournal_Patients_Edit = 670,
         StudentJournal_Patients_Create = 671,
         StudentJournal_Patients_Delete = 672,
-        StudentJournal_Research = 673
+        StudentJournal_Research = 673,
+        // Entities that 007's UpgradeSupport asks the permissions for (OCR payment files, SRE, the cash day-book, the
+        // economy licence per business and per organisation); the first commit gives them no value: theirs are new.
+        OCR = 674,
+        SRE = 675,
+        KasseDagbok = 676,
+        ECONLICENSE = 677,
+        ECONLICENSEORGANISATION = 678
     }
 }

@@ -139,7 +139,12 @@ namespace OPUS.Main
         // India and Russia (049's Application.Utg1 gives them codes 8 and 9): no value in the first commit, new bits
         // that no OpusBuild flag uses.
         IN = 0x400000,
-        RU = 0x800000
+        RU = 0x800000,
+        // Names that 007's UpgradeSupport and BPerios use: Sverige and opCOUNTRY_DK are Sweden and Denmark; Holland
+        // (language code 4 in UpgradeSupport.OpusLang) has no value in the first commit: new bit.
+        Sverige = Sweden,
+        opCOUNTRY_DK = Denmark,
+        Holland = 0x1000000
     }
 
     [Serializable]
@@ -200,7 +205,9 @@ namespace OPUS.Main
         StandAlone = 8,
         // Minor types that 049's Application.Utg2 asks for; no value in the first commit: new bits.
         ConnectOpus = 16,
-        Practica = 32
+        Practica = 32,
+        // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
+        OrdinationDoctor = 64
     }
 
     [Serializable]
@@ -324,7 +331,9 @@ namespace OPUS.Main
         Permission_to_access = 4096,
         Admin = 8192,
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
-        Update = Modify
+        Update = Modify,
+        // 007's UpgradeSupport asks for the write right under its Norwegian name.
+        SKRIVE = WRITE
     }
 
     [Serializable]

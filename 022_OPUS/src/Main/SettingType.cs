@@ -16,6 +16,8 @@ namespace OPUS.Main
         Employee = 11,
         Team = 12,
         Business = 13,
+        // 007's UpgradeSupport reads a clinic setting: the clinic is the business.
+        Clinic = Business,
         Enterprise = 14,
         EmployeeBusiness = 15,
         GroupLocation = 20,

@@ -75,7 +75,9 @@ namespace OPUS.BusinessLogic.Entities
         public enum PayTerminalState
         {
             Closed = 0,
-            Opened = 1
+            Opened = 1,
+            // 007's Service asks whether the terminal is connected under this name: an opened terminal.
+            opusPayTerminal_ConnectedConcrete = Opened
         }
 
         /// <summary>
@@ -106,7 +108,9 @@ namespace OPUS.BusinessLogic.Entities
         public enum opusPayTerminalResult
         {
             Success,
-            Failure
+            Failure,
+            // 007's Service reads the successful result under this name.
+            opusPayResult_Successful = Success
         }
 
 

@@ -17,6 +17,8 @@ namespace OPUS.BusinessLogic.Enums
         FeilVedImport = 4,
         Failed = 4,
         Error1 = 4,
+        // 007's modAutoReader.DisplayErrorMessage names the error status Error.
+        Error = 4,
         _5_Error = 5,
     }
 }

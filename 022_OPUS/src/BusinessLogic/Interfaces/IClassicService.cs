@@ -2,11 +2,28 @@ using OPUS.BusinessLogic.Entities;
 
 namespace OPUS.BusinessLogic.Interfaces
 {
-    public interface IClassicService
+    /// <summary>
+    /// The classic screens' service (007's OPUS.Original.Service). Members written from the
+    /// signatures that Service implements (its Implements clauses), in its order.
+    /// </summary>
+    public partial interface IClassicService
     {
+        int GetAndSetLastInvoiceNoReceiptNo(short typeOfNo, bool onlyGet, int setValue);
+        string GetGLBString();
+        string GetGLBString2();
         /// <summary>
         /// The id picks the business actor whose pay terminal is to be connected.
         /// </summary>
         bool ConnectPayTerminalForBusiness(int businessActorID);
+        string FindPayTerminalForBusiness(int businessActorID);
+        void OpenCtaktLink();
+        bool TestDentiGroup();
+        bool IniAudit();
+        System.Windows.Forms.Form GetOpusExportForm();
+        bool AuditAddRecord(int WorkerID, int CompanyID, int PatientID, int TableID, int RecordID, int CodeID, int TypeID, int EventID, int SeverityID, string Comment = "", bool SetSessionID = false);
+        void UpdateJournalTakstNo(int _InsuranceSystem);
+        void UpdateJournalAlert(long LID, long PID, long BID, long RID, string Reason);
+        bool CheckIfActorIsSelected(OPUS.Data.Main.ActorType typeOfActor);
+        short GetSQLServerVersion();
     }
 }

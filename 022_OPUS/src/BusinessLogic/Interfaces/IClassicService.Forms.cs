@@ -1,0 +1,93 @@
+// Left out (see OPUS.BusinessLogic.csproj): the IClassicService members whose implementations in 007's Service are
+// left out with them (Service.Forms.vb, Service.3.Forms.vb): they open forms and reports of 007 that are not in the
+// build yet, or need what stands nowhere (the Balanse window, SnomedCTStat, ...); see 007's project file.
+using OPUS.BusinessLogic.Entities;
+
+namespace OPUS.BusinessLogic.Interfaces
+{
+    public partial interface IClassicService
+    {
+        void DoDividePayment(long recordID, double amount, long code, long triggerRecordID, long invoiceID);
+        System.Windows.Forms.Form GetPrintInvoicesList();
+        System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
+        System.Windows.Forms.Form GetTurnOverSurveyForm2();
+        System.Windows.Forms.Form GetFrmSnomedToothHealthStatus();
+        bool GetUsingOfSIEXML();
+        System.Windows.Forms.Form GetPaymentSurveyForm(bool isStartedFromElderix);
+        void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
+        void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
+        void OpenInvoice(bool plannedTreatment);
+        System.Windows.Forms.Form GetPaymentForm(ref OPUS.BusinessLogic.Entities.PayTerminal oPT, string elderixFunction, System.Collections.Generic.List<int> v8Ids, string elderixParameter);
+        System.Windows.Forms.Form GetOutstandingSurvey(bool isStartedFromElderix);
+        System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
+        System.Windows.Forms.Form GetPatientSurveyForm();
+        System.Windows.Forms.Form GetVelgDiagnoseForm();
+        void IniCAT();
+        OPUS.BusinessLogic.Entities.PayTerminal ConnectPayTerminal(bool activeBusinessChanged, ref OPUS.BusinessLogic.Entities.PayTerminal currentTerminal);
+        bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
+        double GetDentalCompensationSumTVR2008(double ingKarens, double karens);
+        void CheckToothHelathInfoByPatientID(int PID, System.DateTime Dato1, System.DateTime Dato2, object FDato, ref int ParST, ref int ParDT, ref int ParMT, ref int ParFT, ref int ParAPROX, ref int ParAPROXD1D2, ref int ParDECFL, ref int ParDECT, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD0, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD1, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD2, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD3, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD4, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD5, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD6, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParIMPLANTATER, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParSS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParDS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParMS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParFS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD_APROX, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParF_APROX, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue((short)0)] ref short GrenseMT, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParFissur67T, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParErosjonPermT);
+        void OpenPeriodontal(bool deleted);
+        string IniImagingSoftware();
+        System.Windows.Forms.Form GetCfgGeneralForm();
+        System.Windows.Forms.Form GetCfgAccLinkForm();
+        System.Windows.Forms.Form GetCfgDigitalNorradorForm();
+        void OpenImagingSoftware(int handle, bool v8Hybrid, int idx);
+        void ChangePatientImagingSoftware(int handle, bool v8Hybrid, int idx);
+        void CloseImagingSoftware(int handle, bool v8Hybrid, int idx);
+        System.Windows.Forms.Form GetOpenCfgJrWksForm();
+        System.Windows.Forms.Form GetCfgTrRefForm();
+        System.Windows.Forms.Form GetDentalRecordStatForm(bool isStartedFromElderix = false);
+        System.Windows.Forms.Form OpenDentalRecord(System.Drawing.Size mdiParentClientSize);
+        void DeleteRowFromRecord();
+        System.Windows.Forms.Form GetPrescriptionForm();
+        void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
+        void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
+        bool OKToOpenBalance(short loadType);
+        System.Windows.Forms.Form GetTreatmentGroupsForm();
+        System.Windows.Forms.Form GetChildDentalCareForm();
+        System.Windows.Forms.Form GetNotepadForm();
+        System.Windows.Forms.Form GetCustomerFreeTextRecord(bool v8Hybrid);
+        System.Windows.Forms.Form GetListEpikrisForm();
+        void OpenDentool();
+        System.Windows.Forms.Form GetRptTHDForm();
+        System.Windows.Forms.Form GetTHDataForm();
+        System.Windows.Forms.Form GetAvtrykkForm();
+        string GetDenToolPath();
+        string GetCTaktPath();
+        System.Windows.Forms.Form GetPatientStatisticsForm(bool isStartedFromElderix);
+        System.Windows.Forms.Form GetPatientLoyaltyForm(bool isStartedFromElderix);
+        void PrintIA052210();
+        void PrintIA130008();
+        void PrintIA050612();
+        void PrintIA050620();
+        void PrintIA050620_09();
+        void PrintIA050614();
+        void PrintIA050616();
+        void PrintIA050618();
+        void PrintIA050622();
+        void PrintIA050622_09();
+        void PrintIA050622_10();
+        System.Windows.Forms.Form GetFiDoctorCertificateForm();
+        bool StartDentiGroup(int handle);
+        void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
+        System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
+        System.Windows.Forms.Form GetSESubscriptionForm();
+        int OpenMunicipalityForm();
+        string OpenSchoolForm();
+        System.Windows.Forms.Form GetPrintoutLabelsForm();
+        System.Windows.Forms.Form GetReportTextsForm(int businessRID = 0);
+        System.Windows.Forms.Form GetCfgBehJrForm();
+        System.Windows.Forms.Form GetCfgSkoleKretsForm();
+        void ExportDG();
+        System.Windows.Forms.Form GetCfgTimepriser();
+        void OpenAuditAdminDB();
+        void OpenQueryAdminDB();
+        System.Windows.Forms.Form OpenAnnouncement(int startMode);
+        System.Windows.Forms.Form OpenAnnouncementSearch();
+        System.Windows.Forms.Form GetGalbemexLinkSettings();
+        System.Windows.Forms.Form GetGalbemexLinkAppRec();
+        System.Windows.Forms.Form GetTannlegeVaktenForm();
+        System.Windows.Forms.Form GetHELFOLinkSettings();
+    }
+}
