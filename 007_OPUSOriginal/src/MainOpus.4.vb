@@ -20,138 +20,15 @@ Imports System.Linq
 Partial Public Module MainOpus
 
     
-    Public Sub CheckExaminationPurpose()
-        Dim sSQL As String
-
-        Dim rs As Object = New ADODB.Recordset
-        Dim KodeTekst As String
-        ' Only rows with no ExaminationPurpose yet are read, so an answered row is not asked
-        ' again. Rows that are not X-ray lab codes stay empty and come back on every run.
-        sSQL = "SELECT PID, Kode, CodeX,Fakturert, ExaminationPurpose, Fordeling,FKHon, Tekst, TakstIDText,Fordeling,betID, KretsID, Dato FROM Journal WHERE PID = " & GLBPID & " AND Kode = 25500 AND CodeX = 1 AND Fakturert = 0 AND Fordeling = 2 AND betID is NULL AND KretsID is NULL AND ExaminationPurpose is NULL  ORDER BY Dato"
-
-        rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
-        If Not rs.EOF Then
-            While Not rs.EOF
-                KodeTekst = DataKonv.IkkeNull(rs.Fields("TakstIDText").Value)
-
-                If IsXrayLabb(KodeTekst) Then
-                    'For bare røntgenlabber.. vis spørsmålet da om det er diagnsotisk eller ikke.. 
-                    If UserMessage.ShowQuestion(String.Format(My.Resources.ProjectResources.DefineExaminationPurpose, rs.Fields("Tekst").Value, Format(rs.Fields("dato").Value, "Short Date"), Format(rs.Fields("dato").Value, "Short Time"))) = DialogResult.Yes Then
-                        rs.Fields("ExaminationPurpose").Value = 1
-                    Else
-                        ' Answering "not diagnostic" moves the row to Fordeling 1 with no FKHon,
-                        ' which takes it out of the Fordeling = 2 selection.
-                        rs.Fields("ExaminationPurpose").Value = 0
-                        rs.Fields("Fordeling").Value = "1"
-                        rs.Fields("FKHon").Value = "0"
-                    End If
-                End If
-                rs.Update()
-                rs.MoveNext()
-            End While
-        End If
-        rs.Close()
-
-    End Sub
-    Public Sub CheckExaminationInterval()
-        Dim sSQL As String
-
-        Dim rs As Object = New ADODB.Recordset
-        Dim bDoRefresh As Boolean
-
-        ' SAA01 and SAA02 rows after 2015 count, and SAA03 rows only from treatment year 2017,
-        ' using Dato when BehDato is empty. The inner join leaves out rows whose BID has no
-        ' EmployeeActor.
-        sSQL = "SELECT ID, FaktID , Fordeling, " & _
-                    "        BetID , " & _
-                    "       TVRID , " & _
-                    "       Hon , " & _
-                    "       FKHon2 , " & _
-                    "       FKHon , " & _
-                    "       CodeX , " & _
-                    "       Tekst , " & _
-                    "       UtskTekst , " & _
-                    "       TakstIDText , " & _
-                    "       RefDato , " & _
-                    "       Dato , " & _
-                    "       BehDato , " & _
-                    "       BID , " & _
-                    "       RID , " & _
-                    "       Tann , " & _
-                    "       PID , " & _
-                    "       Debitering , " & _
-                    "       AdditionalCharge , " & _
-                    "       ForhojdErs , " & _
-                    vbTab & "      ExaminationInterval," & _
-                    "        ea.ProviderID FROM Journal INNER JOIN EmployeeActor ea ON Journal.BID = ea.EmployeeLicenseID WHERE " & _
-                    " PID = {0} " & _
-                    "   AND (ISNUmeric(fordeling) = 1 AND Fordeling > 1) " & _
-                    "    AND (Dato > '2015-01-01' AND (TakstIDText = 'SAA01' OR TakstIDText = 'SAA02' OR (TakstIDText = 'SAA03' AND Year(ISNULL(BehDato, Dato)) >= 2017))) " & _
-                    "   AND FaktId IS NULL"
-        bDoRefresh = False
-        rs.Open(String.Format(sSQL, GLBPID), AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
-        If Not rs.EOF Then
-            While Not rs.EOF
-                If IsDBNull(rs.Fields("ExaminationInterval").Value) Then
-                    ' The dialog gets the open recordset positioned on this row, so the FkHon
-                    ' check below reads that same row.
-                    Dim setInterval As New SetExaminationInterval(rs)
-                    setInterval.ShowDialog()
-                End If
-                ' Only rows with reimbursement are checked, and an invalid one gets FkHon 0.
-                ' Intervals 12 and 24 are passed as two separate flags.
-                If rs.Fields("FkHon").Value > 0 Then
-                    Dim id As Integer = rs.Fields("ID").Value
-                    ' BehDato must be set here, because CDate of DBNull throws.
-                    Dim valid As Boolean = ExaminationReimbursementIsValid(id, rs.Fields("TakstIdText").Value, CDate(rs.Fields("BehDato").Value), (rs.Fields("ExaminationInterval").Value = 12), (rs.Fields("ExaminationInterval").Value = 24), CBool(rs.Fields("Fordeling").Value = 2))
-                    If Not valid Then
-                        rs.Fields("FkHon").Value = 0
-                        rs.Update()
-                        bDoRefresh = True
-                    End If
-                End If
-                rs.MoveNext()
-            End While
-        End If
-        rs.Close()
-        ' Hvis vi har endret FkHon, kjør 
-        If bDoRefresh Then
-            OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
-        End If
-
-
-    End Sub
 
     Public Sub StartHelse()
     End Sub
 
-    Public Sub StartHentPas()
-        OpenSearchWindow(Nothing, ActorType.Pasient, True, True, SearchType.Normal)
 
-    End Sub
-
-    Public Sub StartInngGiro()
-        OpenMDIChild(New InngGiro2())
-    End Sub
 
     Public Sub StartJournal(fPrint As Boolean)
     End Sub
 
-    Public Sub StartNotatblokk()
-
-        Dim dlg As New Notatblokk
-
-        If GLBPID > 0 Then
-            PasVelg(GLBPID, False)
-        Else
-            UserMessage.ShowWarning(LoadResString(837)) 'Velg pasient først!
-            Exit Sub
-        End If
-
-        dlg.ShowDialog()
-
-        dlg = Nothing
-    End Sub
 
     Public Sub StartPersonalia()
 
@@ -161,18 +38,6 @@ Partial Public Module MainOpus
 
     End Sub
 
-    Public Sub StartReseptutskrift()
-
-        Dim dlg As New Reseptutskrift
-
-        If GLBPID > 0 Then
-            dlg.ShowDialog()
-            dlg = Nothing
-        Else
-            UserMessage.ShowWarning(LoadResString(404)) 'Velg pasient først!
-            Exit Sub
-        End If
-    End Sub
 
     Public Sub StartTannlanradex()
     End Sub
@@ -183,12 +48,6 @@ Partial Public Module MainOpus
     Public Sub StartTimebok()
     End Sub
 
-    Public Sub StartUtestående()
-
-        Dim dlg As New Utestående
-
-        dlg.Show()
-    End Sub
 
     ''' <summary>
     ''' Uppercases only the first letter, the letters after the first two spaces, and the letters

@@ -46,44 +46,6 @@ Partial Public Module Norsk
         End If
     End Function
 
-    ''' <summary>
-    ''' Expects sFDato in DDMMYY form and sPersNr as five digits, so that together they make 11
-    ''' digits. Any other input returns the default "19".
-    ''' </summary>
-    Public Function CenturyFromNoFNr(ByVal sFDato As String, ByVal sPersNr As String) As String
-        '********************************************************************************************
-        On Error GoTo ErrLine
-        Const CDEFCERTURY = "19"
-        Dim lPersNr As Short
-        Dim lMonth As Short
-        Dim sNOFnr As String
-
-        sNOFnr = sFDato & sPersNr
-
-        ' The default is set before any conversion, so the error path also returns "19".
-        CenturyFromNoFNr = CDEFCERTURY
-        If Not (Len(sNOFnr) = 11) Or Not (IsNumeric(sNOFnr)) Then
-            Exit Function
-        End If
-
-        ' Takes the first three digits of sPersNr.
-        lPersNr = CShort(Mid(sNOFnr, 7, 3))   '//personNr
-        ' Positions 5-6 are the two-digit year when sFDato is DDMMYY, as CreateNOFnr builds it.
-        lMonth = CShort(Mid(sNOFnr, 5, 2))    '//Month
-
-        '//Sjekker 19xx eller 18xx
-        If ((Val(CStr(lPersNr)) >= 500) And (Val(CStr(lPersNr)) <= 749)) And (Val(CStr(lMonth)) > 54) Then
-            ' Example: 612 with 60 gives "18", and 612 with 10 gives "20". Values 750-999 with 55
-            ' or more, and anything below 500, keep "19".
-            CenturyFromNoFNr = "18"
-        ElseIf ((Val(CStr(lPersNr)) >= 500) And (Val(CStr(lPersNr)) <= 999)) And (Val(CStr(lMonth)) < 55) Then
-            CenturyFromNoFNr = "20"
-        End If
-        '//Default Value just in case
-        Exit Function
-ErrLine:
-        VisErr("Norsk.CenturyFromNoFNr")
-    End Function
 
     ''' <summary>
     ''' Returns 0 when both check digits match, 5 for wrong length, non-digits or a failed check,
@@ -196,43 +158,6 @@ ErrLine:
         CheckNOFnr = 1
     End Function
 
-    ''' <summary>
-    ''' An explicit group wins: any "B…" becomes "B", C1, C2 and E are kept, and every other value
-    ''' is replaced by an age-based group. Returns "" when there is no usable group and no date
-    ''' after OA date zero.
-    ''' </summary>
-    Public Function ThGruppe(ByVal Gruppe As String, ByVal FDato As Date) As String
-        ThGruppe = ""
-        If Not Left(Gruppe, 1) = "B" And Not Gruppe = "C1" And Not Gruppe = "C2" And Not Gruppe = "E" Then Gruppe = ""
-        If Gruppe <> "" Then
-            If Left(Gruppe, 1) = "B" Then Gruppe = "B"
-            ThGruppe = Gruppe
-        ElseIf IsDate(FDato) And FDato > Date.FromOADate(0) Then
-            Select Case UpgradeSupport.OpusLang
-                Case OpuslangTyper.Norsk
-                    ' Age is the difference in calendar years, not exact age. Someone born 31 Dec
-                    ' 2005 counts the same as someone born 1 Jan 2005, and a future date gives a
-                    ' negative value, which falls into the youngest group.
-                    If Year(Now) - Year(FDato) <= 19 Then
-                        ThGruppe = "A"
-                    ElseIf Year(Now) - Year(FDato) > 19 Then
-                        ThGruppe = "F"
-                    End If
-                Case Else
-                    ' Other languages: 0-2 gives A1, 3-18 gives A2, 19-20 gives D, and above 20
-                    ' gives F.
-                    If Year(Now) - Year(FDato) <= 2 Then
-                        ThGruppe = "A1"
-                    ElseIf Year(Now) - Year(FDato) <= 18 Then
-                        ThGruppe = "A2"
-                    ElseIf Year(Now) - Year(FDato) <= 20 Then
-                        ThGruppe = "D"
-                    ElseIf Year(Now) - Year(FDato) > 20 Then
-                        ThGruppe = "F"
-                    End If
-            End Select
-        End If
-    End Function
 
     ''' <summary>
     ''' Maps the price list's StartDate to the insurance system for its calendar year. Dates before
@@ -322,25 +247,7 @@ ErrLine:
         End Select
     End Function
 
-    Public Function IsFrikortRef15(ByVal Ref As OpusNRefType15, Optional ByVal TakstNr As String = "") As Boolean
-        'Sjekker om det er Takstkort
-        Select Case Ref
-            Case OpusNRefType15.Bitt, OpusNRefType15.aBitt, OpusNRefType15.BittF
-                IsFrikortRef15 = True
-            Case Else
-                IsFrikortRef15 = False
-        End Select
-    End Function
 
-    Public Function IsFrikortRef24(ByVal Ref As OpusNRefType15, Optional ByVal TakstNr As String = "") As Boolean
-        'Sjekker om det er Takstkort
-        Select Case Ref
-            Case OpusNRefType15.PerioB, OpusNRefType15.Bitt, OpusNRefType15.aBitt, OpusNRefType15.BittF
-                IsFrikortRef24 = True
-            Case Else
-                IsFrikortRef24 = False
-        End Select
-    End Function
 
 
     Public Function IsHonRef08(ByVal Ref As OpusNRefType08) As Boolean

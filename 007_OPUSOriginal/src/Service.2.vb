@@ -1,4 +1,3 @@
-Imports OPUS.BusinessLogic.Interfaces.IClassicService
 
 Partial Public Class Service
     Implements BusinessLogic.Interfaces.IClassicService

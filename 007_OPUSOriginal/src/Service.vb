@@ -5,13 +5,6 @@ Partial Public Class Service
 
 #Region " Subscription Functions "
 
-    ''' <summary>
-    ''' Forwards to the auto-reader payment split with the shared auto-read settings. The three
-    ''' trailing arguments are fixed at 0, 0 and False for every call made through this service.
-    ''' </summary>
-    Public Sub DoDividePayment(ByVal recordID As Long, ByVal amount As Double, ByVal code As Long, ByVal triggerRecordID As Long, ByVal invoiceID As Long) Implements BusinessLogic.Interfaces.IClassicService.DoDividePayment
-        Rallavik.AutoReader.modDividePayment.DivideOpusPayment(GetAutoReadSettings(), recordID, amount, code, triggerRecordID, invoiceID, 0, 0, False)
-    End Sub
 
     ''' <summary>
     ''' Passes Nothing and 0 for the last two HentOgSettNr arguments, so callers of this interface
@@ -21,239 +14,20 @@ Partial Public Class Service
         Return HentOgSettNr(typeOfNo, onlyGet, setValue, Nothing, 0)
     End Function
 
-    ''' <summary>
-    ''' The form factories in this file share one pattern: a construction error is shown through
-    ''' VisErr and the caller gets Nothing. Every caller must therefore handle a Nothing form.
-    ''' </summary>
-    Public Function GetPrintInvoicesList() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetPrintInvoicesList
-        Try
-            Return New frmUtskriftFakturor
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
 
-    ''' <summary>
-    ''' The Elderix flag is set in the initializer, before the caller shows the form, so it is already
-    ''' in place when the form loads.
-    ''' </summary>
-    Public Function GetTurnOverSurveyForm(ByVal isStartedFromElderix As Boolean) As Form _
-        Implements BusinessLogic.Interfaces.IClassicService.GetTurnOverSurveyForm
-        Try
-            Return New frmOmsetn With {.IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    Public Function GetTurnOverSurveyForm2() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTurnOverSurveyForm2
-        Try
-            Return New frmOmsetn2
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    Public Function GetFrmSnomedToothHealthStatus() As Form Implements BusinessLogic.Interfaces.IClassicService.GetFrmSnomedToothHealthStatus
-        Try
-            Return New frmSnomedToothHealthStatus
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    ''' <summary>
-    ''' SIE XML is reported only for the president economy type. For every other type, and after any
-    ''' error, the answer is False.
-    ''' </summary>
-    Public Function GetUsingOfSIEXML() As Boolean Implements BusinessLogic.Interfaces.IClassicService.GetUsingOfSIEXML
 
-        Try
-            Dim usingOfSie As Boolean = False
-            If IsEconomyTypePresident() Then
-                Dim Accounts As New clsAccounts
-                ' The accounting settings are loaded for the current pubCID before SieXML is read.
-                Accounts.GetByAccountingID(pubCID)
-                usingOfSie = Accounts.SieXML
-            End If
-            Return usingOfSie
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return False
-        End Try
 
-    End Function
 
-    Public Function GetPaymentSurveyForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPaymentSurveyForm
-        Try
-            Return New frmPaymentView With {.IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    ''' <summary>
-    ''' Starts payment for the selected patient with the given pay terminal. Errors are re-raised,
-    ''' not shown here.
-    ''' </summary>
-    Sub OpenCash(ByRef oPT As BusinessLogic.Entities.PayTerminal) Implements BusinessLogic.Interfaces.IClassicService.OpenCash
-        On Error GoTo ErrorHandler
 
-        ' A Static local in an instance method is kept per Service instance. The flag blocks a
-        ' second entry, for example a repeated click, while a payment start is still running on
-        ' this instance.
-        Static running As Boolean
 
-        If running Then Exit Sub
 
-        ' The terminal is stored in the shared field before the checks, so it is replaced even
-        ' when no payment is started.
-        objPayTerminal = oPT
-        running = True
 
-        If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-            ' And evaluates both sides, so OralHealthMsg is called, and its age prompt can appear,
-            ' even when the contact type is -32000. Payment starts only when both sides hold.
-            If Not (objPas.ContactType = -32000) And OralHealthMsg() Then
-                FakturaOption = "Fakt1"
-                StartBetaling()
-            End If
-        End If
 
-        running = False
-        Exit Sub
-
-' Every error handler in this class adds a line with "OPUS" to the description and re-raises with
-' the same number and source, so callers can see that the error passed through here.
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Sub
-
-    ''' <summary>
-    ''' Same flow as OpenCash. The only difference is the True passed to StartBetaling.
-    ''' </summary>
-    Sub OpenCard(ByRef oPT As BusinessLogic.Entities.PayTerminal) Implements BusinessLogic.Interfaces.IClassicService.OpenCard
-        On Error GoTo ErrorHandler
-
-        ' This guard is separate from the one in OpenCash, so the two entry points do not block
-        ' each other.
-        Static running As Boolean
-        If running Then Exit Sub
-
-        objPayTerminal = oPT
-
-        running = True
-        If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-            ' As in OpenCash, OralHealthMsg runs even for contact type -32000 because And does not
-            ' short-circuit.
-            If Not (objPas.ContactType = -32000) And OralHealthMsg() Then
-                FakturaOption = "Fakt1"
-                StartBetaling(True)
-            End If
-        End If
-        running = False
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Sub
-
-    Sub OpenInvoice(ByVal plannedTreatment As Boolean) Implements BusinessLogic.Interfaces.IClassicService.OpenInvoice
-
-        On Error GoTo ErrorHandler
-
-        If Not CheckIfActorIsSelected(Data.Main.ActorType.cust) Then Exit Sub
-
-        ' The order of the branches matters. A planned treatment always uses "Fakt2", even for
-        ' contact type -32000, and the OralHealthMsg prompt is asked only on the ordinary
-        ' invoicing path.
-        If plannedTreatment Then
-            'Plannlagd behandling
-            StartFakturering("Fakt2")
-
-        ElseIf (objPas.ContactType = -32000) Then
-            '90-konto
-            StartFakturering("SamlRak")
-
-        Else
-            'Fakturering
-            If OralHealthMsg() Then
-                StartFakturering("Fakt1")
-            End If
-
-        End If
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-
-    End Sub
-
-    ''' <summary>
-    ''' The terminal is stored in the shared objPayTerminal before the form is built, so it is in
-    ''' place before the form exists. The Elderix values are handed over unchanged.
-    ''' </summary>
-    Function GetPaymentForm(ByRef oPT As BusinessLogic.Entities.PayTerminal, _
-                     ByVal elderixFunction As String, _
-                     ByVal v8Ids As Generic.List(Of Integer), _
-                     ByVal elderixParameter As String) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPaymentForm
-        Try
-            objPayTerminal = oPT
-            Return New InngGiro2 With {.ElderixFunction = elderixFunction, .ElderixIds = v8Ids, .ElderixParameter = elderixParameter}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetOutstandingSurvey(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetOutstandingSurvey
-        Try
-            Return New Utestående With {.IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Same form as GetOutstandingSurvey, switched into another view by the
-    ''' ShowClaimFK_FK65Plus_Patient flag.
-    ''' </summary>
-    Function GetClaimFK_FK65Plus_Patient() As Form Implements BusinessLogic.Interfaces.IClassicService.GetClaimFK_FK65Plus_Patient
-        Try
-            Return New Utestående With {.ShowClaimFK_FK65Plus_Patient = True}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetPatientSurveyForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientSurveyForm
-        Try
-            Return New RPTRegn
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetVelgDiagnoseForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetVelgDiagnoseForm
-        Try
-            Return New frm_VelgDiagnose
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
     ''' <summary>
     ''' Any failure while reading the global yields an empty string instead of an error, and no
@@ -275,101 +49,8 @@ ErrorHandler:
         End Try
     End Function
 
-    ''' <summary>
-    ''' Reads the terminal client name from the registry under OPUS\CAT\Client. When TestCAT fails,
-    ''' the user gets a critical message titled with that name, and nothing is thrown.
-    ''' </summary>
-    Sub IniCAT() Implements BusinessLogic.Interfaces.IClassicService.IniCAT
-        Try
-            Dim sTypProg As String
-            sTypProg = GetSetting("OPUS", "CAT", "Client", "")
-            If Not TestCAT(sTypProg) Then
-                MsgBox("Problem starting " & sTypProg & " Client" & vbCrLf & _
-                       "Check payment terminal settings for this computer", MsgBoxStyle.Critical, sTypProg)
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-    End Sub
 
 
-    ''' <summary>
-    ''' Returns Nothing for legacy POSPay/Spectra clients and when no terminal is configured. A
-    ''' newly created and opened terminal is returned only for other types, and only when
-    ''' activeBusinessChanged is True.
-    ''' </summary>
-    <Obsolete("Obsolete due to scenario #3730 (OPUS 7.1)")> _
-    Function ConnectPayTerminal(ByVal activeBusinessChanged As Boolean, ByRef currentTerminal As BusinessLogic.Entities.PayTerminal) As BusinessLogic.Entities.PayTerminal Implements BusinessLogic.Interfaces.IClassicService.ConnectPayTerminal
-        Dim retVal As BusinessLogic.Entities.PayTerminal = Nothing
-
-        Try
-
-            ' FindPayTerminal can also insert terminal rows and clear the registry client setting,
-            ' so this call has side effects beyond the lookup.
-            Dim typeProg As String = FindPayTerminal() 'fn uses LinkFields - which also is checked.
-            If typeProg = "POSPay" Or typeProg = "Spectra" Then
-                If pp Is Nothing Then
-                    ' TestCAT runs only while pp is Nothing. In both cases this branch returns
-                    ' Nothing.
-                    TestCAT(typeProg)
-                    retVal = Nothing ' this is used to indicate to the UI that an old type of pay term is connected
-                End If
-
-            ElseIf typeProg = "None" Or typeProg = "" Then
-                retVal = Nothing ' used to indicate that there is no pay term or an old type of pay term connected
-            Else
-
-                ' With an unchanged business, the result is Nothing and the current terminal is
-                ' left as it is.
-                If activeBusinessChanged Then
-                    ' Close current pay terminal
-                    If Not currentTerminal Is Nothing Then
-                        ' Only a terminal in the connected state is closed. In any other state it
-                        ' is just dropped.
-                        If currentTerminal.State = BusinessLogic.Entities.PayTerminalBase.PayTerminalState.opusPayTerminal_ConnectedConcrete Then
-                            currentTerminal.Close()
-                        End If
-                        ' currentTerminal is ByRef, so clearing it also clears the caller's
-                        ' reference, together with the shared objPayTerminal.
-                        currentTerminal = Nothing
-                        objPayTerminal = Nothing
-                    End If
-                    ' Create new pay terminal. This is done as a common function in  BusinessLogic.Controllers.PayTerminalController.CreatePayTerminal
-                    retVal = BusinessLogic.Controllers.PayTerminalController.CreatePayTerminal([Global].OpusGlobal.Instance.ActiveBusiness.ActorID, [Global].OpusGlobal.Instance.ActiveCustomer.ActorID, Nothing)
-                    ' Open pay terminal
-                    If retVal.Open() <> 0 Then
-                        ' A non-zero result from Open means the connect failed. The terminal
-                        ' object is still returned.
-                        MsgBox(ProjectResources.PayTerminal_ErrorConnectingToConfiguredPayTerminal)
-                    Else
-                        ' Lets pending window messages run before the error code, status and state
-                        ' are read.
-                        Application.DoEvents()
-                        ' Inform the user of error or non error connecting to the pay terminal.
-                        If retVal.getLastErrorCode > 0 Then
-                            Dim msg As String = retVal.getLastErrorText
-                            msg = "Error connecting to pay terminala; " & msg
-                            MsgBox(msg)
-                        End If
-                        ' The status and state checks are independent of each other and of the
-                        ' error code, so one failed open can show up to three messages.
-                        If retVal.Status <> BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.opusPayResult_Successful Then
-                            MsgBox("Error opening pay terminal")
-                        End If
-                        If retVal.State <> BusinessLogic.Entities.PayTerminalBase.PayTerminalState.opusPayTerminal_ConnectedConcrete Then
-                            MsgBox("Error opening pay terminal")
-                        End If
-                    End If
-
-
-                End If
-            End If
-
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-        Return retVal
-    End Function
 
     ''' <summary>
     ''' Returns "None", "POSPay", "Spectra", "BBS" or "Stralfors" for the active business and
@@ -540,32 +221,6 @@ ErrorHandler:
         Return typeProg
     End Function
 
-    ''' <summary>
-    ''' Returns True for a legacy POSPay/Spectra client, which is tested here while pp is Nothing,
-    ''' and for no terminal. Every other type returns False. After an exception, VisErr runs and the
-    ''' function ends without a Return, giving the Boolean default False.
-    ''' </summary>
-    Function ConnectPayTerminalForBusiness(ByVal businessActorID As Integer) As Boolean Implements BusinessLogic.Interfaces.IClassicService.ConnectPayTerminalForBusiness
-
-        Try
-
-            Dim typeProg As String = FindPayTerminalForBusiness(businessActorID)
-            If typeProg = "POSPay" Or typeProg = "Spectra" Then
-                If pp Is Nothing Then
-                    TestCAT(typeProg)
-                End If
-                Return True
-            ElseIf typeProg = "None" Or typeProg = "" Then
-                Return True
-            Else
-                Return False
-            End If
-
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-
-    End Function
 
 
     ''' <summary>
@@ -722,518 +377,45 @@ ErrorHandler:
         Return typeProg
     End Function
 
-    ''' <summary>
-    ''' Wrapper over RollBackTVR, with the arguments passed in the same order.
-    ''' </summary>
-    Function RollBackTVR2008(ByVal recordID As Long, ByVal seClaimMessageID As Long, ByVal RID As Integer, ByVal insuranceSystem As Integer, ByVal sendReverseClaim As Boolean) As Boolean Implements BusinessLogic.Interfaces.IClassicService.RollBackTVR2008
-        Return RollBackTVR(recordID, seClaimMessageID, RID, insuranceSystem, sendReverseClaim)
-    End Function
 
 
-    Function GetDentalCompensationSumTVR2008(ByVal ingKarens As Double, ByVal karens As Double) As Double Implements BusinessLogic.Interfaces.IClassicService.GetDentalCompensationSumTVR2008
-        Return GetCompensationSumTVR2008(ingKarens, karens)
-    End Function
-
-    ''' <summary>
-    ''' Forwards to SjekkPasient. The ByRef counters receive its results. The text, flag and two
-    ''' counters it also fills are locals here and are dropped.
-    ''' </summary>
-    Sub CheckToothHelathInfoByPatientID(ByVal PID As Integer, ByVal Dato1 As Date, ByVal Dato2 As Date, ByVal FDato As Object, ByRef ParST As Integer, ByRef ParDT As Integer, ByRef ParMT As Integer, ByRef ParFT As Integer, ByRef ParAPROX As Integer, ByRef ParAPROXD1D2 As Integer, ByRef ParDECFL As Integer, ByRef ParDECT As Integer, Optional ByRef ParD0 As Integer = 0, Optional ByRef ParD1 As Integer = 0, Optional ByRef ParD2 As Integer = 0, Optional ByRef ParD3 As Integer = 0, Optional ByRef ParD4 As Integer = 0, Optional ByRef ParD5 As Integer = 0, Optional ByRef ParD6 As Integer = 0, Optional ByRef ParIMPLANTATER As Integer = 0, Optional ByRef ParSS As Integer = 0, Optional ByRef ParDS As Integer = 0, Optional ByRef ParMS As Integer = 0, Optional ByRef ParFS As Integer = 0, Optional ByRef ParD_APROX As Integer = 0, Optional ByRef ParF_APROX As Integer = 0, Optional ByRef GrenseMT As Short = 0, Optional ByRef ParFissur67T As Integer = 0, Optional ByRef ParErosjonPermT As Integer = 0) Implements BusinessLogic.Interfaces.IClassicService.CheckToothHelathInfoByPatientID
-
-        Dim S As String = ""
-        Dim rapp As Boolean = False
-        Dim new_data1 As Integer = 0, new_data2 As Integer = 0
-
-        SjekkPasient(PID, Dato1, Dato2, FDato, ParST, ParDT, ParMT, ParFT, ParAPROX, ParAPROXD1D2, ParDECFL, ParDECT, ParD0, ParD1, ParD2, ParD3, ParD4, ParD5, ParD6, ParIMPLANTATER, ParSS, ParDS, ParMS, ParFS, ParD_APROX, ParF_APROX, GrenseMT, ParFissur67T, ParErosjonPermT, S, Nothing, rapp, new_data1, new_data2)
-
-    End Sub
 
 
-    ''' <summary>
-    ''' Opens the periodontal chart only when a patient is selected. The deleted flag is passed
-    ''' through to StartPerio.
-    ''' </summary>
-    Sub OpenPeriodontal(ByVal deleted As Boolean) Implements BusinessLogic.Interfaces.IClassicService.OpenPeriodontal
-        On Error GoTo ErrorHandler
-
-        If Not CheckIfActorIsSelected(Data.Main.ActorType.cust) Then Exit Sub
-
-        StartPerio(True, 0, Nothing, deleted)
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Sub
 
 
-    ''' <summary>
-    ''' Loads the X-ray link settings and returns their result, or an empty string after an error.
-    ''' </summary>
-    Function IniImagingSoftware() As String Implements BusinessLogic.Interfaces.IClassicService.IniImagingSoftware
-        Try
-            Return LoadGlbXRayLinks()
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return ""
-        End Try
-    End Function
+
 
 #End Region
 
 #Region " UI Functions: General Config Area "
 
-    Function GetCfgGeneralForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgGeneralForm
-        Try
-            Return New frmArbStasjon
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetCfgAccLinkForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgAccLinkForm
-        Try
-            Return New frmCfgAccLink
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetCfgDigitalNorradorForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgDigitalNorradorForm
-        Try
-            Return New frmDigitalNorrador
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Starts StartNorrador with the window handle and the hybrid flag. Errors are shown, not thrown.
-    ''' </summary>
-    Sub OpenImagingSoftware(ByVal handle As Integer, ByVal v8Hybrid As Boolean, ByVal idx As Integer) Implements BusinessLogic.Interfaces.IClassicService.OpenImagingSoftware
-        Try
-            StartNorrador(handle, 0, v8Hybrid, "", True)
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' Acts only when the first X-ray link's mode starts with "B", in either case. Names not listed
-    ''' do nothing. Errors are not caught here.
-    ''' </summary>
-    Sub ChangePatientImagingSoftware(ByVal handle As Integer, ByVal v8Hybrid As Boolean, ByVal idx As Integer) Implements BusinessLogic.Interfaces.IClassicService.ChangePatientImagingSoftware
-        Dim xRayMode As String = GlbXRayLink(0).Mode
-        If UCase(Left(xRayMode, 1)) = "B" Then
-            Dim Name As String = GlbXRayLink(0).Name
-
-            Select Case Name
-
-                Case XRayLinkName(11)
-                    XRayVision.StartXVa3("Bar")
-
-                Case XRayLinkName(9)
-                    DentalVision.SendMessage("Background")
-
-                Case XRayLinkName(10)
-                    Dimaxis.SendMessage(handle, xRayMode)
-
-                Case XRayLinkName(16)
-                    StartCustomLink(handle, xRayMode)
-                Case XRayLinkName(17)
-                    StartImageBank(handle, xRayMode)
-
-                Case XRayLinkName(3)
-                    CDR.SendMessage(handle, v8Hybrid, xRayMode)
-
-                Case XRayLinkName(14)
-                    VisiQuick.VQMessage(handle, xRayMode, True)
-
-                Case XRayLinkName(8)
-                    ' ManualStart is read from entry idx, while the name and mode come from entry
-                    ' 0.
-                    Dim ManualStart As Boolean = GlbXRayLink(idx).ManualStart
-                    clsDentalEye2.SendMessage(handle, ManualStart, xRayMode)
-
-            End Select
-        End If
-    End Sub
-
-    ''' <summary>
-    ''' Sends the close message "X" to the program named in the first link. Digident is stopped
-    ''' through its own routine, and names not listed are ignored.
-    ''' </summary>
-    Sub CloseImagingSoftware(ByVal handle As Integer, ByVal v8Hybrid As Boolean, ByVal idx As Integer) Implements BusinessLogic.Interfaces.IClassicService.CloseImagingSoftware
-        Dim Name As String = GlbXRayLink(0).Name
-        Select Case Name
-            Case XRayLinkName(5)
-                StoppDigident()
-
-            Case XRayLinkName(10)
-                Dimaxis.SendMessage(handle, "X")
-
-            Case XRayLinkName(14)
-                VisiQuick.VQMessage(handle, "X", True)
-
-            Case XRayLinkName(3)
-                CDR.SendMessage(handle, v8Hybrid, "X")
-
-            Case XRayLinkName(8)
-                clsDentalEye2.SendMessage(handle, True, "X")
-        End Select
-    End Sub
-
-    Function GetOpenCfgJrWksForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetOpenCfgJrWksForm
-        Try
-
-            Return New frmOpJour
-
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetCfgTrRefForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgTrRefForm
-        Try
-            Return New frmDefTrygd
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' There is no Try here, so a constructor failure reaches the caller instead of VisErr.
-    ''' </summary>
-    Function GetDentalRecordStatForm(Optional ByVal isStartedFromElderix As Boolean = False) As Form Implements BusinessLogic.Interfaces.IClassicService.GetDentalRecordStatForm
-        Return New frm_JournalStat With {.IsStartedFromElderix = isStartedFromElderix}
-    End Function
-
-    ''' <summary>
-    ''' Returns Nothing when no patient is selected. Otherwise it returns the shared Journal
-    ''' instance, sized to the MDI parent's client area.
-    ''' </summary>
-    Function OpenDentalRecord(ByVal mdiParentClientSize As System.Drawing.Size) As Form Implements BusinessLogic.Interfaces.IClassicService.OpenDentalRecord
-        Try
-            OpenDentalRecord = Nothing
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-
-                OpenDentalRecord = Journal.DefInstance(mdiParentClientSize.Width, mdiParentClientSize.Height)
-
-            End If
-            Return OpenDentalRecord
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Deletes one journal row by ID after two confirmations. Each deletion is counted per day in
-    ''' the registry.
-    ''' </summary>
-    Sub DeleteRowFromRecord() Implements BusinessLogic.Interfaces.IClassicService.DeleteRowFromRecord
-        Try
-            If UI.General.UserMessage.ShowQuestion(LoadResString(2484) & vbCrLf & LoadResString(2485)) = System.Windows.Forms.DialogResult.Yes Then
-                Dim NewCode As Short
-                Dim NewMSg As Double
-                Dim CMsg As String
-                Dim JID As Integer
-
-                ' The counter is kept under Ret\System, keyed by today's OLE Automation day
-                ' number. Each new day starts from the default "0".
-                NewCode = GetSetting("Ret", "System", CLng(Today.ToOADate), "0")
-
-
-                ' Example: with pubCID "7" the prompt shows 14, and the only accepted answer is 14
-                ' times today's whole day number. Non-numeric input fails the Double conversion
-                ' and ends in VisErr.
-                NewMSg = InputBox(LoadResString(2486) & vbCrLf & vbCrLf & LoadResString(2487) & (Val(pubCID) * 2))
-                If NewMSg <> (Val(pubCID) * 2) * DateValue(VB6.Format(Now, "Short Date")).ToOADate Then
-                    UI.General.UserMessage.ShowWarning(LoadResString(2492))
-                    Exit Sub
-                End If
-
-                CMsg = InputBox(LoadResString(2488), LoadResString(2489))
-                If CMsg = "" Then Exit Sub
-
-                ' Only a numeric ID leads to the DELETE. The counter and GLBJrOppdatert are
-                ' updated only after it has run.
-                If IsNumeric(CMsg) Then
-                    JID = CMsg
-                    modODBC.sqlExecute("DELETE FROM Journal WHERE ID = " & JID, 0, True)
-                    NewCode = NewCode + 1
-                    SaveSetting("Ret", "System", CLng(Today.ToOADate), NewCode)
-                    UI.General.UserMessage.ShowInformation(LoadResString(2490))
-                    GLBJrOppdatert = 0
-                Else
-                    UI.General.UserMessage.ShowWarning(LoadResString(2491))
-
-                End If
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-
-    End Sub
-
-    Function GetPrescriptionForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPrescriptionForm
-        Try
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-                Return New Reseptutskrift
-            Else
-                Return Nothing
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Runs only after OKToOpenBalance allows it. With loadType 3 and OpusLang 0, Lagre saves at
-    ''' once and nothing is shown. Otherwise the shared Balanse form opens modally over frmParent.
-    ''' </summary>
-    Sub OpenInitialBalance(ByVal frmParent As System.Windows.Forms.Form, ByVal loadType As Short) Implements BusinessLogic.Interfaces.IClassicService.OpenInitialBalance
-        On Error GoTo ErrorHandler
-
-        'Kontrollerar om ingående saldo kan öppnas
-        If Not OKToOpenBalance(loadType) Then Exit Sub
-        With Balanse.DefInstance
-
-            .LoadType = loadType
-            If loadType = 3 And OpusLang = 0 Then
-                .Lagre()
-            Else
-                .ShowDialog(frmParent)
-            End If
-        End With
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-
-    End Sub
-
-    ''' <summary>
-    ''' Same as the overload above, but the form is shown modeless and receives the due date first.
-    ''' The due date is not used on the direct-save path.
-    ''' </summary>
-    Sub OpenInitialBalance(ByVal frmParent As System.Windows.Forms.Form, ByVal loadType As Short, ByVal invoiceDueDate As Date) Implements BusinessLogic.Interfaces.IClassicService.OpenInitialBalance
-        On Error GoTo ErrorHandler
-
-        'Kontrollerar om ingående saldo kan öppnas
-        If Not OKToOpenBalance(loadType) Then Exit Sub
-        With Balanse.DefInstance
-
-            .LoadType = loadType
-            If loadType = 3 And OpusLang = 0 Then
-                .Lagre()
-            Else
-                .dtmDate = invoiceDueDate
-                .Show()
-            End If
-        End With
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-
-    End Sub
-
-    ''' <summary>
-    ''' Only loadType 3, 4 and 6 have checks, and every other type is allowed. For loadType 3, an
-    ''' OpusLang other than 0 or 1 leaves the result False.
-    ''' </summary>
-    Function OKToOpenBalance(ByVal loadType As Short) As Boolean Implements BusinessLogic.Interfaces.IClassicService.OKToOpenBalance
-        On Error GoTo ErrorHandler
-        Dim CheckOK As Boolean = False
-
-
-        Select Case loadType
-            Case 3 'Ingående saldo
-                Select Case OpusLang
-                    Case 0 'Frisk
-                        CheckOK = True
-                    Case 1
-                        Dim StartOnly As Boolean = False
-                        Dim Reason As Short = 0
-                        If SlutBehOK(StartOnly, Reason) Then
-                            CheckOK = True
-                        Else
-                            UI.General.UserMessage.ShowInformation(LoadResString(2498))
-                        End If
-
-                End Select
-
-            Case 4 'Ingående högkostnadsskydd
-                'Kontrollerar om pasienten är över 65 år
-                If DateDiff("d", Date.Now, DateAdd("YYYY", 65, MakeDate(Year(objPas.PasFDato)))) < 0 Then
-                    ' Answering Yes continues with the opening. Only No stops it.
-                    If Val(MsgBox("Patienten är över 65 år." & vbCrLf & "Vid behandling med fördelning 'Ä' ska alternativet 'Ingående högkostnadsskydd 65+' användas." & vbCrLf & "Vill du fortsätta?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Exclamation)) = MsgBoxResult.No Then
-                        Return False
-                    End If
-                    CheckOK = True
-                Else
-                    CheckOK = True
-                End If
-
-
-            Case 6 'Ingående karensbelopp
-                'Kontrollerar om pasienten är under 65 år
-                If DateDiff("d", Date.Now, DateAdd("YYYY", 65, MakeDate(Year(objPas.PasFDato)))) > 0 Then
-                    If UI.General.UserMessage.ShowWarningQuestion("Patienten är inte 65 år." & vbCrLf & "Vid all behandling ska alternativet 'Ingående karensbelopp' användas." & vbCrLf & "Vill du fortsätta?", MessageBoxDefaultButton.Button2) = DialogResult.No Then
-                        Return False
-                    End If
-                    CheckOK = True
-                Else
-                    CheckOK = True
-                End If
-
-
-            Case Else
-                CheckOK = True
-
-        End Select
-
-        Return CheckOK
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-
-
-    End Function
-
-    Function GetTreatmentGroupsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTreatmentGroupsForm
-
-        Try
-            Return New frm_BehGrupper
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
-
-    ''' <summary>
-    ''' Tag marks the frmAbonn mode: "1" here and "0" in GetSESubscriptionForm. IniForm and
-    ''' HentDataBarn run only when the tag held "0".
-    ''' </summary>
-    Function GetChildDentalCareForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetChildDentalCareForm
-        Try
-
-            Dim f As New frmAbonn
-            If f.Tag = "0" Then
-                f.Tag = "1"
-
-                f.IniForm()
-                f.HentDataBarn()
-
-            Else
-                f.Tag = "1"
-            End If
-            Return f
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
-
-    Function GetNotepadForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetNotepadForm
-        Try
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-                Return New Notatblokk
-            Else
-                Return Nothing
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetCustomerFreeTextRecord(ByVal v8Hybrid As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetCustomerFreeTextRecord
-        Try
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-                Return New frmFritekstjournal With {.V8Hybrid = v8Hybrid}
-            Else
-                Return Nothing
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetListEpikrisForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetListEpikrisForm
-        Try
-            Return New frmHenvList
-
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
 
     Sub OpenCtaktLink() Implements BusinessLogic.Interfaces.IClassicService.OpenCtaktLink
         OpenCTakt()
     End Sub
 
-    Sub OpenDentool() Implements BusinessLogic.Interfaces.IClassicService.OpenDentool
-        StartDenTool(0)
-    End Sub
-
-    Function GetRptTHDForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetRptTHDForm
-        Try
-            Return New frmRptTHD
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Needs a selected patient whose birth date is after Date.MinValue. Without a birth date the
-    ''' user is warned and Nothing is returned.
-    ''' </summary>
-    Function GetTHDataForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTHDataForm
 
 
-        Try
-            Dim formTHD As Form = Nothing
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-                If objPas.PasFDato > Date.MinValue Then
-                    formTHD = New frmTannlanradex
-                Else
-                    UI.General.UserMessage.ShowWarning(LoadResString(405))
-                    formTHD = Nothing
-                End If
-            Else
-                formTHD = Nothing
-            End If
-            Return formTHD
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    Function GetAvtrykkForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetAvtrykkForm
-        Try
-            Return New Avtrykk
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
 #End Region
 
@@ -1262,122 +444,21 @@ ErrorHandler:
         Return RetVal
     End Function
 
-    ''' <summary>
-    ''' Also sets GlbDenTool: False for an empty path, True otherwise. After an error the flag is
-    ''' left unchanged and Nothing is returned.
-    ''' </summary>
-    Function GetDenToolPath() As String Implements BusinessLogic.Interfaces.IClassicService.GetDenToolPath
-        Try
-            Dim tmp As String = Dentool.DenToolPath()
-            If tmp = "" Then
-                GlbDenTool = False
-            Else
-                GlbDenTool = True
-            End If
-            Return tmp
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    ''' <summary>
-    ''' Also sets GlbCtakt the same way: False for an empty path, True otherwise. It is left
-    ''' unchanged after an error.
-    ''' </summary>
-    Function GetCTaktPath() As String Implements BusinessLogic.Interfaces.IClassicService.GetCTaktPath
-        Try
-            Dim tmpPath As String = modCtakt.CtaktExe()
-            If tmpPath = "" Then
-                GlbCtakt = False
-            Else
-                GlbCtakt = True
-            End If
-            Return tmpPath
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    ''' <summary>
-    ''' Statistics and loyalty use the same form. Tag "1" or "2" selects which view it shows.
-    ''' </summary>
-    Function GetPatientStatisticsForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientStatisticsForm
-        Try
-            Return New frmPasientStat With {.Tag = "1", .IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    Function GetPatientLoyaltyForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientLoyaltyForm
-        Try
-            Return New frmPasientStat With {.Tag = "2", .IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
 #End Region
 
 
 #Region " Printing Norwegian IA forms "
 
-    Sub PrintIA052210() Implements BusinessLogic.Interfaces.IClassicService.PrintIA052210
-        SkrivNoTrygdSoknadStonadBidrag(0)
-    End Sub
-    Sub PrintIA130008() Implements BusinessLogic.Interfaces.IClassicService.PrintIA130008
-        SkrivNoTrygdSoknadYrkesskade(0)
-    End Sub
-    Sub PrintIA050612() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050612
-        SkrivNoTrygdSkjema(0, True)
-    End Sub
-    Sub PrintIA050620() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050620
-        SkrivNoTrygdSkjema08(0, True, False, "")
-    End Sub
-    Sub PrintIA050620_09() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050620_09
-        SkrivNoTrygdSkjema09(0, True, False, "")
-    End Sub
-    Sub PrintIA050614() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050614
-        SkrivNoTrygdRegnAnnen(0, True)
-    End Sub
-    Sub PrintIA050616() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050616
-        SkrivNoTrygdRegnOrto(0, True)
-    End Sub
-    Sub PrintIA050618() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050618
-        SkrivNoSamleregning(0, True)
-    End Sub
-    Sub PrintIA050622() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050622
-        SkrivNoSamleregning08(0, True, "")
-    End Sub
 
-    Sub PrintIA050622_09() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050622_09
-        SkrivNoSamleregning09(0, True, Norsk.OpusNInsuranceSystem.IS2009, "")
-    End Sub
 
-    ''' <summary>
-    ''' Same routine as PrintIA050622_09. Only the insurance system differs: IS2010 instead of
-    ''' IS2009.
-    ''' </summary>
-    Sub PrintIA050622_10() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050622_10
-        SkrivNoSamleregning09(0, True, Norsk.OpusNInsuranceSystem.IS2010, "")
-    End Sub
 
 #End Region
 
 #Region " UI Functions: Materials from doctor's certificates "
 
-    Function GetFiDoctorCertificateForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetFiDoctorCertificateForm
-        Try
-            Return New frmRptFDoctorCert2
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
 #End Region
 
@@ -1388,93 +469,14 @@ ErrorHandler:
         Return Result
     End Function
 
-    Function StartDentiGroup(ByVal handle As Integer) As Boolean Implements BusinessLogic.Interfaces.IClassicService.StartDentiGroup
-        Svensk.StartDGXL(handle)
-    End Function
 
 #End Region
 
 #Region " Subscription Functions "
 
-    Sub OpenSERequest(ByVal frmParent As System.Windows.Forms.Form, Optional ByRef dontShowSave As Boolean = False, Optional ByRef lngRequestID As Integer = 0, Optional ByRef strJournalID As String = "") Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenSERequest
-        On Error GoTo ErrorHandler
-        StartPreRequest(dontShowSave, lngRequestID, strJournalID)
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Sub
 
 
-    ''' <summary>
-    ''' With abonnemang True, the form is used only to debit. The entry with item data 7 is
-    ''' selected, the debit handler runs, and Nothing is returned. Otherwise the form is returned
-    ''' without being shown.
-    ''' </summary>
-    Function GetSETVRForm(ByVal abonnemang As Boolean) As System.Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.GetSETVRForm
 
-        Dim frmTVR As FKassen
-        Dim i As Integer
-
-        Try
-
-            frmTVR = New FKassen
-            GetSETVRForm = Nothing
-
-            frmTVR.ID = 0
-
-            If abonnemang Then
-                frmTVR.bIkkeVisDialog = True
-                For i = 0 To frmTVR.cboFordelning.Items.Count - 1
-                    ' When no entry has item data 7, the selection stays as the form set it, and
-                    ' the debit still runs.
-                    If VB6.GetItemData(frmTVR.cboFordelning, i) = 7 Then 'Schablon
-                        frmTVR.cboFordelning.SelectedIndex = i
-                        Exit For
-                    End If
-                Next i
-                frmTVR.cmdDebiter_Click(New Object, New System.EventArgs)
-            Else
-                'Ikke abonnemang
-                GetSETVRForm = frmTVR
-            End If
-
-            ' Only the local variable is cleared. A returned form stays referenced through the
-            ' function result.
-            frmTVR = Nothing
-
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
-
-    ''' <summary>
-    ''' Counterpart of GetChildDentalCareForm. IniForm and the active subscription grid are loaded
-    ''' only when the tag held "1".
-    ''' </summary>
-    Function GetSESubscriptionForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetSESubscriptionForm
-        Try
-
-            Dim f As New frmAbonn
-            If f.Tag = "1" Then
-                f.Tag = "0"
-                f.IniForm()
-                f.chkAktiv.CheckState = CheckState.Checked
-                f.FillAbGrid()
-
-            Else
-                f.Tag = "0"
-            End If
-            Return f
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
 
 #End Region
 
@@ -1494,90 +496,17 @@ ErrorHandler:
         Call Err.Raise(Err.Number, Err.Source, Err.Description)
     End Function
 
-    Function OpenMunicipalityForm() As Integer Implements BusinessLogic.Interfaces.IClassicService.OpenMunicipalityForm
-        On Error GoTo ErrorHandler
-        Dim frmSelect As New frmSelect
-        frmSelect.Text = "Hent kommune"
-        frmSelect.ShowDialog()
-        Return frmSelect.SelectedID
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Function
 
-    Function OpenSchoolForm() As String Implements BusinessLogic.Interfaces.IClassicService.OpenSchoolForm
-        On Error GoTo ErrorHandler
-        Dim frmVelgKrets As New frmVelgKrets
-        frmVelgKrets.ShowDialog()
-        Return frmVelgKrets.strArray
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Function
 
 #End Region
 
 #Region "Other Report Functions"
 
-    Function GetPrintoutLabelsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPrintoutLabelsForm
-        Try
-            Return New frm_RptJourLabel
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    ''' <summary>
-    ''' The range check runs before the Try, so a negative ID throws to the caller instead of going
-    ''' to VisErr.
-    ''' </summary>
-    Function GetReportTextsForm(Optional ByVal businessRID As Integer = 0) As Form Implements BusinessLogic.Interfaces.IClassicService.GetReportTextsForm
-        If businessRID < 0 Then
-            Throw New ArgumentOutOfRangeException("The license Id must be 0 or greater")
-        End If
-        Try
-            Return New frm_rptTekster(businessRID)
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    Function GetCfgBehJrForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgBehJrForm
-        Try
-            Return New frmCfgBehJr
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    Function GetCfgSkoleKretsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgSkoleKretsForm
-        Try
-            Return New CfgSkolekrets
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    Sub ExportDG() Implements BusinessLogic.Interfaces.IClassicService.ExportDG
-        Try
-            ExportDGXL()
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-    End Sub
 
-    Function GetCfgTimepriser() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgTimepriser
-        Try
-            Return New frmTimepriser
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
 
 #End Region
@@ -1593,58 +522,49 @@ ErrorHandler:
 
 #Region "Audit"
 
-    Sub OpenAuditAdminDB() Implements BusinessLogic.Interfaces.IClassicService.OpenAuditAdminDB
-        Audit.AdminAuditDB()
-    End Sub
 
-    Sub OpenQueryAdminDB() Implements BusinessLogic.Interfaces.IClassicService.OpenQueryAdminDB
-        Audit.QueryAuditDB()
-    End Sub
 
 
 #End Region
 
 #Region "Reports"
 
-    ''' <summary>
-    ''' Prints rptTilbud built from ds with the PRINTTYPE_DRABEVIK print type. Failures are shown, not
-    ''' thrown.
-    ''' </summary>
-    Sub PrintTilbud(ByVal ds As System.Data.DataSet)
-        Try
-            UI.General.PrintUI.PrintReport(New rptTilbud(ds), UI.General.PrintType.PRINTTYPE_DRABEVIK)
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-    End Sub
 
 
 #End Region
 
 #Region "Announcement"
 
-    ''' <summary>
-    ''' startMode is set before the form is returned, so it is in place when the caller shows the
-    ''' form.
-    ''' </summary>
-    Function OpenAnnouncement(ByVal startMode As Integer) As Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenAnnouncement
-        On Error GoTo ErrorHandler
-        Dim frmAnnouncement As New frmAnnouncement
-        frmAnnouncement.startMode = startMode
-        Return frmAnnouncement
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Function
 
-    Function OpenAnnouncementSearch() As Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenAnnouncementSearch
-        On Error GoTo ErrorHandler
-        Return New frmAnnouncementSearch
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Function
 
 #End Region
 
+
+
+    ''' <summary>
+    ''' Returns True for a legacy POSPay/Spectra client, which is tested here while pp is Nothing,
+    ''' and for no terminal. Every other type returns False. After an exception, VisErr runs and the
+    ''' function ends without a Return, giving the Boolean default False.
+    ''' </summary>
+    Function ConnectPayTerminalForBusiness(ByVal businessActorID As Integer) As Boolean Implements BusinessLogic.Interfaces.IClassicService.ConnectPayTerminalForBusiness
+
+        Try
+
+            Dim typeProg As String = FindPayTerminalForBusiness(businessActorID)
+            If typeProg = "POSPay" Or typeProg = "Spectra" Then
+                If pp Is Nothing Then
+                    TestCAT(typeProg)
+                End If
+                Return True
+            ElseIf typeProg = "None" Or typeProg = "" Then
+                Return True
+            Else
+                Return False
+            End If
+
+        Catch ex As System.Exception
+            VisErr(ex)
+        End Try
+
+    End Function
 End Class

@@ -9,7 +9,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 ''' Writes audit rows for one application session to the Audit table. The audit connection is opened
 ''' in Init, and SessionID is the ID of the session-start row.
 ''' </summary>
-Friend Class clsAudit
+Partial Friend Class clsAudit
 
 	Private m_cnnAuditDB As ADODB.Connection
 	Private m_cnnOpusDB As ADODB.Connection
@@ -26,11 +26,6 @@ Friend Class clsAudit
     Private m_colAuditEventDescriptions As Collection
     Private m_colAuditEventIDs As Collection
 
-    ''' <summary>
-    ''' These fields hold the dialogs only while they are shown, and they are cleared afterwards.
-    ''' </summary>
-    Private WithEvents _frmAdmin As frmAdminAuditDB
-    Private WithEvents _frmQuery As frmQueryAuditDB
 
 
     ''' <summary>
@@ -534,32 +529,8 @@ ErrorHandler:
     End Function
 
 
-    ''' <summary>
-    ''' Always returns 0. Errors raised by the dialog are swallowed at the label below.
-    ''' </summary>
-    Friend Function QueryAuditDB() As Integer
-
-        On Error GoTo ErrorHandler
-        _frmQuery = New frmQueryAuditDB
-        _frmQuery.ShowDialog()
-        ' Clearing the field after the modal dialog closes drops the WithEvents link to the form.
-        _frmQuery = Nothing
-ErrorHandler:
-    End Function
 
 
-    Friend Function AdminAuditDB() As Integer
-
-        On Error GoTo ErrorHandler
-        _frmAdmin = New frmAdminAuditDB
-        ' Only an OK from the admin dialog re-runs Init with the current main connection, so State
-        ' reflects any changes made there. Cancel leaves the current session untouched.
-        If _frmAdmin.ShowDialog() = DialogResult.OK Then
-            Init(CnnOpusDB)
-        End If
-        _frmAdmin = Nothing
-ErrorHandler:
-    End Function
 
 
     ''' <summary>

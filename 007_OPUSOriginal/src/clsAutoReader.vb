@@ -16,20 +16,10 @@ Imports OPUS.Original.XLApp
 ''' <summary>
 ''' Holds the AutoReader component and forwards the interest invoices it produces to invoicing.
 ''' </summary>
-Friend Class clsAutoReader
+Partial Friend Class clsAutoReader
 	
 	Private WithEvents AutoReader As Rallavik.AutoReader.clsUOAutoReader
 	
-	''' <summary>
-	''' The received array and True are passed on unchanged to CreateInterestInvoice.
-	''' </summary>
-	Private Sub AutoReader_CreateInterestInvoice2(ByRef arrBet() As Rallavik.AutoReader.clsUOAutoReader.InterestInvoice2)
-		On Error Resume Next
-		Call CreateInterestInvoice(True, arrBet)
-		Exit Sub
-LocalErr: 
-           Call UserMessage.ShowError(Me, CStr(Err.Number) & " " & Err.Description & " AutoReader_CreateInterestInvoice")
-	End Sub
 	
 	''' <summary>
 	''' Called from the constructor, so every new clsAutoReader starts with its own AutoReader

@@ -455,7 +455,7 @@ End Class
 ''' Holds chart drawing coordinates for one examination type. No values are checked or related to
 ''' each other here.
 ''' </summary>
-<System.Runtime.InteropServices.ProgId("clsCoordinates_NET.clsCoordinates")> Public Class clsCoordinates
+<System.Runtime.InteropServices.ProgId("clsCoordinates_NET.clsCoordinates")> Partial Public Class clsCoordinates
 
     Private mvarx1 As Single
     Private mvarx2 As Single
@@ -463,16 +463,7 @@ End Class
     Private mvarx4 As Single
     Private mvary1 As Single
     Private mvary2 As Single
-    Private mvarExamineType As ParodGraph.EnumExamine
 
-    Public Property ExamineType() As ParodGraph.EnumExamine
-        Get
-            ExamineType = mvarExamineType
-        End Get
-        Set(ByVal Value As ParodGraph.EnumExamine)
-            mvarExamineType = Value
-        End Set
-    End Property
 
 
     Public Property y2() As Single

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports OPUS.UI.General
 
-Module modGeneral
+Partial Module modGeneral
 
     ''' <summary>
     ''' DBNull becomes an empty string; any other value is converted to String by late binding.
@@ -16,22 +16,5 @@ Module modGeneral
         End If
     End Function
 
-    Public Sub PrintReport(ByVal reportId As Integer, ByVal reportType As Short, ByVal preview As Boolean)
-        Dim rpt As New rptAutoRead
-
-        rpt.ID = reportId
-        rpt.intType = reportType
-
-        ' The preview needs the report run first so its Document exists; the print branch hands it
-        ' over unrun.
-        If preview Then
-            rpt.Run()
-            Dim printer As New DataDynamics.ActiveReports.Interop.SystemPrinter()
-            Dim f As New frmPrintPreview(rpt, rpt.Document.Name, printer)
-            f.ShowDialog()
-        Else
-            PrintUI.PrintReport(rpt, PrintType.reportFios)
-        End If
-    End Sub
 
 End Module

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Module modSpectra
+Partial Module modSpectra
 
     'The return (result) from the Spectra startslide window procedure
     Declare Function CallWindowProc Lib "user32" Alias "CallWindowProcA" (ByVal lpPrevWndFunc As Integer, ByVal HWnd As Integer, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
@@ -34,23 +34,5 @@ Module modSpectra
     ''' </summary>
     Public Const CM_SCOCLIMSG As Integer = 1124
 
-    ''' <summary>
-    ''' Every message, this one included, is passed on to the procedure held in lpPrevWndProc. That
-    ''' value must be set before any message arrives.
-    ''' </summary>
-    Public Function ScoWindowProc(ByVal hw As Integer, ByVal uMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-
-        Select Case uMsg
-            Case CM_SCOCLIMSG
-                ' The message only enables MsgTimer, so result polling runs later from the timer
-                ' and not inside the window procedure.
-                frmSpectra.DefInstance.MsgTimer.Enabled = True
-            Case Else
-                ' Simply process the Windows message
-        End Select
-        'Call our new window procedure
-        ScoWindowProc = CallWindowProc(lpPrevWndProc, hw, uMsg, wParam, lParam)
-
-    End Function
 
 End Module

@@ -1,0 +1,55 @@
+Option Strict Off
+Option Explicit On
+' Left out: members moved unchanged out of clsUOAutoReader.vb; they wait for types not in the build: frmAutoRead, frmAutoReadReports (forms/reports: issues 14, 15; others: see the project file).
+Imports OPUS.UI.General
+Imports OPUS.UI.Main
+
+Partial Class clsUOAutoReader
+    Public Sub OpenReports2()
+        On Error GoTo OpenReports_Error
+
+        strMsg = LoadResString(10020)
+        objUOAutoReader = Me
+
+        Dim frmReports As New frmAutoReadReports
+        frmReports.ShowDialog()
+
+        Exit Sub
+
+OpenReports_Error:
+
+        MsgBox(Err.Description & ", " & Err.Source & " clsUOAutoReader.OpenReports")
+    End Sub
+
+    ''' <summary>
+    ''' Errors are shown in a message box and not raised, so the caller never learns that the form
+    ''' failed.
+    ''' </summary>
+    Public Sub AutoRead2(ByVal autoReadType As BusinessLogic.Enums.AutoReadEnum)
+        On Error GoTo AutoRead_Error
+
+        strMsg = LoadResString(10020)
+        objUOAutoReader = Me
+
+        Dim f As New frmAutoRead
+        ' Set before ShowDialog, which blocks until the form closes, so the read type is in place
+        ' when the form loads.
+        f._autoReadType = autoReadType
+        f.ShowDialog()
+
+        Exit Sub
+
+AutoRead_Error:
+
+        MsgBox(Err.Description & ", " & Err.Source & " clsUOAutoReader.AutoRead")
+    End Sub
+
+    Public Sub RaiseEventCreateInvoice2(ByRef arrBet() As InterestInvoice2)
+
+        ' The report is always shown for this path.
+        Dim showReport As Boolean = True
+        'Call function in modFaktura
+        modFaktura.CreateInterestInvoice(showReport, arrBet)
+
+    End Sub
+End Class

@@ -1,0 +1,19 @@
+Imports OPUS.Original
+Imports Xunit
+
+' Norway: the HELFO refund of a treatment line under the 2009 rules (Norsk.SettNoRef09).
+Public Class NorskRefundTests
+
+    <Fact>
+    Public Sub RefundFollowsTheRefundTypeAndIsCappedAtTheFee()
+        ' A fixed-rate type pays the public rate, scaled down when the fee is below it: fee 800 against a rate of 1000 pays 800.
+        Assert.Equal(800.0, Norsk.SettNoRef09(Norsk.OpusNRefType09.PerioA, 800, 500, 1000))
+        ' Orthodontics with a Kjeveortoped always pays 75 percent of the public fee.
+        Assert.Equal(1500.0, Norsk.SettNoRef09(Norsk.OpusNRefType09.TUFKjort, 3000, 2000, 0))
+        ' A percentage type pays its refund class of the public fee; no type and no fee pay nothing.
+        Assert.Equal(1200.0, Norsk.SettNoRef09(Norsk.OpusNRefType09.SMT, 3000, 2000, 0, Norsk.OpusNRefusion.Ref60))
+        Assert.Equal(0.0, Norsk.SettNoRef09(Norsk.OpusNRefType09.Ingen, 3000, 2000, 1000))
+        Assert.Equal(0.0, Norsk.SettNoRef09(Norsk.OpusNRefType09.PerioA, 0, 500, 1000))
+    End Sub
+
+End Class
