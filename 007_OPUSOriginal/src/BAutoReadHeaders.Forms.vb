@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of BAutoReadHeaders.vb; they wait for types not in the build: frmAutoRead, stdole (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of BAutoReadHeaders.vb; they wait for the forms/reports frmAutoRead (issues 14, 15); members of left-out code AddNewFile, AddNewHeader, AddNewRecord, BAutoReadHeaders, BeginTransaction, CommitTransaction, DBAutoRead, DisplayErrorMessage, FileCreatedDate, FileNo, FileReadDate, GetEnumerator, RegisterPayments, RollBackTransaction, System_Renamed; what stands nowhere: IUnknown.
 
 Partial Class BAutoReadHeaders
 	''' <summary>

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of BPerios.2.vb; they wait for types not in the build: EnumToothSystem (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of BPerios.2.vb; they wait for members of left-out code BPerios, CreateNewParod, EnumConditionType, EnumToothSystem, GetRecordSetByCustomerID, GetRecordSetByPerioID.
 Imports ADODB
 Imports Microsoft.VisualBasic.Compatibility
 Imports VB = Microsoft.VisualBasic

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of BPerios.3.vb; they wait for types not in the build: AddFMInformation (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of BPerios.3.vb; they wait for members of left-out code AddFMInformation, BPerios, EnumToothSystem, GetToothName, GetToothStatus, MyParodSettings; what stands nowhere: opParodType.
 Imports OPUS.Global
 Imports OPUS.Main
 

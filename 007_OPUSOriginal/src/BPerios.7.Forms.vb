@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of BPerios.7.vb; they wait for types not in the build: SnomedCTStat (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of BPerios.7.vb; they wait for members of left-out code BPerios, UserID; what stands nowhere: SnomedCTStat.
 
 Partial Class BPerios
     ''' <summary>

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of DBAutoRead.vb; they wait for types not in the build: frmAutoRead (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of DBAutoRead.vb; they wait for the forms/reports frmAutoRead (issues 14, 15); members of left-out code AddToJournal, DBAutoRead, FindCustomerProviderBusiness, FindFirstInvoiceInPaymentTable, FoundInJournalTable, FoundInPaymentTable, GetOCR, GetRecordText, IsCustomerReferenceNumber, OKToMarkAsLoss, PaymentFileSystem, PaymentType, RaiseEventCreateInvoice2, RolledBackRecord, pAterforJournal.
 Imports OPUS.Global
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of DBSWin.vb; they wait for types not in the build: GlbXRayLink, PersonalNumber (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of DBSWin.vb; they wait for members of left-out code PersonalNumber.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module DBSWin

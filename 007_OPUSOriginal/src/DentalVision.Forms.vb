@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of DentalVision.vb; they wait for types not in the build: GlbXRayLink (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of DentalVision.vb; they wait for what stands nowhere: MakeDate.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module DentalVision

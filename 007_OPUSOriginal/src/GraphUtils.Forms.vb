@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of GraphUtils.vb; they wait for types not in the build: ParodGraph (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of GraphUtils.vb; they wait for the forms/reports ParodGraph (issues 14, 15).
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module GraphUtils

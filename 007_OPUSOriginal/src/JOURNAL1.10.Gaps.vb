@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of JOURNAL1.10.vb; they need what stands nowhere in the build: AboDato, FinnOgResetRenter, HasPatientPaidSioCorrection, Opuslanguage, SumPayments (see the project file).
+' Left out: members moved unchanged out of JOURNAL1.10.vb; they wait for members of left-out code DeleteInvoiceAndOtherPayer, TypeOfCoin; what stands nowhere: AboDato, FinnOgResetRenter, HasPatientPaidSioCorrection, Opuslanguage, SumPayments.
 Imports System.Data.SqlClient
 Imports OPUS.Main
 Imports OPUS.[Global]

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of JOURNAL1.11.vb; they wait for types not in the build: Journal (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of JOURNAL1.11.vb; they wait for the forms/reports Journal (issues 14, 15).
 Imports OPUS.Global
 Imports OPUS.Global.OpusGlobal
 Imports OPUS.Main

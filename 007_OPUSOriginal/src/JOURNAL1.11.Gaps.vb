@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of JOURNAL1.11.vb; they need what stands nowhere in the build: OpusCountry.ISO3950 (see the project file).
+' Left out: members moved unchanged out of JOURNAL1.11.vb; they wait for what stands nowhere: ISO3950.
 Imports OPUS.Global
 Imports OPUS.Global.OpusGlobal
 Imports OPUS.Main

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of JOURNAL1.2.vb; they wait for types not in the build: Journal (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of JOURNAL1.2.vb; they wait for the forms/reports Journal (issues 14, 15); members of left-out code GetISO3950SiteText, ResettFlater.
 Imports OPUS.General
 Imports System.Reflection
 Imports OPUS.Global

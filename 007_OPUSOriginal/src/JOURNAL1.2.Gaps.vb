@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of JOURNAL1.2.vb; they need what stands nowhere in the build: GetRightText, OpusIsTRRefundOrthoText, OpusIsTRRefundText, Public Overloads Sub DoRefreshDentalForms, SetRefundRateIs, SetRefundRateOrthoIs (see the project file).
+' Left out: members moved unchanged out of JOURNAL1.2.vb; they wait for members of left-out code UserID; what stands nowhere: DoRefreshDentalForms, GetRightText, OpusIsTRRefundOrthoText, OpusIsTRRefundText, SetRefundRateIs, SetRefundRateOrthoIs.
 Imports OPUS.General
 Imports System.Reflection
 Imports OPUS.Global

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of JOURNAL1.3.vb; they need what stands nowhere in the build: FKResponseResultType.Accepted, FKResponseResultType.SemiAccepted, OKToRollBackTVR, OpusResources, PatientHandler.GetMessageFromFKAsync, ReverseSeClaimMessage, RollBackTVRGetClaimMessageById, eLanguage, enumFKGroupStatus, enumFakturert (see the project file).
+' Left out: members moved unchanged out of JOURNAL1.3.vb; they wait for members of left-out code CheckDeleteEconomicSoftware, CheckDeleteInvoice, pAterforJournal; what stands nowhere: Accepted, GetMessageFromFKAsync, OKToRollBackTVR, OpusResources, ReverseSeClaimMessage, RollBackTVRGetClaimMessageById, SemiAccepted, eLanguage, enumFKGroupStatus, enumFakturert.
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General
 Imports System.Data.SqlClient

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of JOURNAL1.7.vb; they wait for types not in the build: SetMakulerat (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of JOURNAL1.7.vb; they wait for members of left-out code RolledBackRecord, SetMakulerat.
 Imports System.Collections.Generic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General

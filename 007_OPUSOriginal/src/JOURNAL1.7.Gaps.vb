@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of JOURNAL1.7.vb; they need what stands nowhere in the build: Lang, RecordIsExportedToKasseDagbok (see the project file).
+' Left out: members moved unchanged out of JOURNAL1.7.vb; they wait for members of left-out code GetToothName, HentSisteOvfID; what stands nowhere: Lang, RecordIsExportedToKasseDagbok.
 Imports System.Collections.Generic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of JOURNAL1.8.vb; they wait for types not in the build: ErrMod (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of JOURNAL1.8.vb; they wait for the left-out code they call.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module JOURNAL1

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of JOURNAL1.8.vb; they need what stands nowhere in the build: EKSTERN_AVREGNING, FORSKUDDSBETALING (see the project file).
+' Left out: members moved unchanged out of JOURNAL1.8.vb; they wait for members of left-out code CheckDeleteEconomicSoftware, CheckDeleteInvoice, CheckDeletePayments, ReCalculateRestAmount, RolledBackRecord; what stands nowhere: EKSTERN_AVREGNING, FORSKUDDSBETALING.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module JOURNAL1

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of JOURNAL1.vb; they need what stands nowhere in the build: EmployeeType.StudentEmployee (see the project file).
+' Left out: members moved unchanged out of JOURNAL1.vb; they wait for members of left-out code EnumStatusType, SetStatusPerio, TypeOfCoin, UserID, clsPerio, modPerio; what stands nowhere: Day, StudentEmployee.
 Imports System.Math
 Imports ADODB
 Imports OPUS.Original.MainOpus

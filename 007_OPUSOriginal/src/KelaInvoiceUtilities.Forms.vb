@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of KelaInvoiceUtilities.vb; they wait for types not in the build: IsXrayLabb, ValidateFinnishSSN (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of KelaInvoiceUtilities.vb; they wait for the forms/reports Journal (issues 14, 15); members of left-out code IsXrayLabb, ValidateFinnishSSN; what stands nowhere: Hygienist.
 Imports ADODB
 Imports OPUS.Data.Main
 

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of MainOpus.2.vb; they wait for types not in the build: Avtrykk, InngGiro2, frmFaktKont, frmOmsetn (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of MainOpus.2.vb; they wait for the forms/reports Avtrykk, InngGiro2, frmOmsetn (issues 14, 15); members of left-out code ComputerID, PrintCAT, PrintInvoice, PrintKvitteringIs, PrintMiniCAT, PrintMiniKvittering, PrintMiniKvitteringIs; what stands nowhere: DoRefreshDentalForms.
 Imports OPUS.UI.General
 Imports OPUS.Global
 

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of MainOpus.3.vb; they wait for types not in the build: frmFaktKont (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of MainOpus.3.vb; they wait for what stands nowhere: DoRefreshDentalForms.
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Shared
 Imports Infragistics.Win

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of MainOpus.4.vb; they wait for types not in the build: InngGiro2, Notatblokk, Reseptutskrift, SetExaminationInterval, Utestående (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of MainOpus.4.vb; they wait for the forms/reports InngGiro2, Notatblokk, Reseptutskrift, SetExaminationInterval, Utestående (issues 14, 15); members of left-out code ExaminationReimbursementIsValid, PasVelg; what stands nowhere: DoRefreshDentalForms, Kassa.
 Imports ADODB
 Imports OPUS.UI
 Imports OPUS.UI.General

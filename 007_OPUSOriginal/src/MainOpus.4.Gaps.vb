@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of MainOpus.4.vb; they need what stands nowhere in the build: ActorType.Pasient, Resources.ProjectResources (see the project file).
+' Left out: members moved unchanged out of MainOpus.4.vb; they wait for members of left-out code IsXrayLabb; what stands nowhere: Kassa, Pasient.
 Imports ADODB
 Imports OPUS.UI
 Imports OPUS.UI.General

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of MainOpus.5.vb; they wait for types not in the build: InngGiro2, frmPosPayCardSelection, frmRptFDoctorCert, frmRptFDoctorCert2 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of MainOpus.5.vb; they wait for the forms/reports InngGiro2, frmRptFDoctorCert2 (issues 14, 15).
 Imports ADODB
 Imports Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General

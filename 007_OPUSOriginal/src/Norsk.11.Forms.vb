@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.11.vb; they wait for types not in the build: SkrivNoTrygdSoknadOrto, SkrivNoTrygdSoknadStonadBidrag, SkrivNoTrygdSoknadYrkesskade (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.11.vb; they wait for members of left-out code SkrivNoTrygdSoknadOrto, SkrivNoTrygdSoknadStonadBidrag, SkrivNoTrygdSoknadYrkesskade.
 Imports OPUS.UI.General
 Imports ActiveReports
 Imports Opus.EDISkjema25

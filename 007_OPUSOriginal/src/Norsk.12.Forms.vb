@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.12.vb; they wait for types not in the build: rptNoTSoknadOrto, rptNoTSoknadYrkesskade (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.12.vb; they wait for the forms/reports rptNoTSoknadOrto, rptNoTSoknadYrkesskade (issues 14, 15); members of left-out code KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General

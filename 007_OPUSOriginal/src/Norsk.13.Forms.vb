@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.13.vb; they wait for types not in the build: rptNoTSoknad07 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.13.vb; they wait for the forms/reports rptNoTSoknad07 (issues 14, 15); members of left-out code KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports OPUS.UI.General
 Imports Microsoft.VisualBasic.Compatibility
 

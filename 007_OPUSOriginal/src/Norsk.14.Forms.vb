@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.14.vb; they wait for types not in the build: SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema, SkrivNoTrygdSkjema08, SkrivNoTrygdSkjema09, SkrivNoTrygdSkjema11, SkrivNoTrygdSkjema12 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.14.vb; they wait for members of left-out code SkrivNoTrygdRegnAnnen, SkrivNoTrygdRegnOrto, SkrivNoTrygdSkjema, SkrivNoTrygdSkjema08, SkrivNoTrygdSkjema09, SkrivNoTrygdSkjema11, SkrivNoTrygdSkjema12.
 Imports ADODB
 Imports OPUS.Original.DataKonv
 Imports OPUS.UI.General

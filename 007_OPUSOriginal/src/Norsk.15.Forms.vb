@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.15.vb; they wait for types not in the build: rptNoTRefusjon07 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.15.vb; they wait for the forms/reports rptNoTRefusjon07 (issues 14, 15); members of left-out code KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports ADODB
 Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.16.vb; they wait for types not in the build: rptNoTRefusjon08 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.16.vb; they wait for the forms/reports rptNoTRefusjon08 (issues 14, 15); members of left-out code Flater, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.Original.mod_Tekniker
 Imports OPUS.Original.DataKonv

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.18.vb; they wait for types not in the build: rptNoTRefusjon09 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.18.vb; they wait for the forms/reports rptNoTRefusjon09 (issues 14, 15); members of left-out code Flater, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module Norsk

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.19.vb; they wait for types not in the build: rptNoTRefusjon09 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.19.vb; they wait for the forms/reports rptNoTRefusjon09 (issues 14, 15); members of left-out code Flater, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports DataDynamics.ActiveReports
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.23.vb; they wait for types not in the build: rptNoTSamleregning09 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.23.vb; they wait for the forms/reports rptNoTSamleregning09 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 Imports System.Web

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.26.vb; they wait for types not in the build: PrintFaktura (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.26.vb; they wait for members of left-out code PrintFaktura, pAterforJournal.
 Imports OPUS.UI.General.MessageBoxModule
 Imports ADODB.SchemaTypeEnum
 Imports ADODB.ConnectionModeEnum

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.27.vb; they need what stands nowhere in the build: OpusNRefType14.Jegeriskole (see the project file).
+' Left out: members moved unchanged out of Norsk.27.vb; they wait for what stands nowhere: Jegeriskole.
 Imports OPUS.Userrights
 Imports System.Windows.Forms.Control
 Imports System.Runtime.CompilerServices

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.30.vb; they wait for types not in the build: VisErr (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.30.vb; they wait for the left-out code they call.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module Norsk

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.30.vb; they need what stands nowhere in the build: OpusNRefType15.aBitt, OpuslangTyper (see the project file).
+' Left out: members moved unchanged out of Norsk.30.vb; they wait for what stands nowhere: OpuslangTyper, aBitt.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module Norsk

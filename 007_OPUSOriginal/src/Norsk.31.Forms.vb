@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.31.vb; they wait for types not in the build: frm_NAV0807, frm_NAV0807_2019 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.31.vb; they wait for the forms/reports frm_NAV0807, frm_NAV0807_2019 (issues 14, 15).
 Imports ADODB
 
 Partial Module Norsk

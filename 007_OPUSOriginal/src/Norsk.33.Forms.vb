@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.33.vb; they wait for types not in the build: rptNoTRefusjon141, rptNoTRefusjon142 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.33.vb; they wait for the forms/reports rptNoTRefusjon141, rptNoTRefusjon142 (issues 14, 15); members of left-out code Flater, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports OPUS.UI.General
 Imports OPUS.UI.Main
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

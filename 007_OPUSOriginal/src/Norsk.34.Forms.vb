@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.34.vb; they wait for types not in the build: rptNoTRefusjon151, rptNoTRefusjon152 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.34.vb; they wait for the forms/reports rptNoTRefusjon151, rptNoTRefusjon152 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports OPUS.UI.General.PrintUI

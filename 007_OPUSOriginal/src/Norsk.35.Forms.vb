@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.35.vb; they wait for types not in the build: rptNoTRefusjon161, rptNoTRefusjon162 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.35.vb; they wait for the forms/reports rptNoTRefusjon161, rptNoTRefusjon162 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 Imports DataDynamics.ActiveReports

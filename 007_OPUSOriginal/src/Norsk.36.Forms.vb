@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.36.vb; they wait for types not in the build: rptNoTRefusjon171, rptNoTRefusjon172 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.36.vb; they wait for the forms/reports Journal, rptNoTRefusjon171, rptNoTRefusjon172 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports OPUS.UI.General.PrintUI
 Imports OPUS.UI.General.BoldUI
 Imports Opus.Common

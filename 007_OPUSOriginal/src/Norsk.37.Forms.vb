@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.37.vb; they wait for types not in the build: rptNoTRefusjon181, rptNoTRefusjon182 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.37.vb; they wait for the forms/reports rptNoTRefusjon181, rptNoTRefusjon182 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports Opus.DataAccess
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Export.Pdf

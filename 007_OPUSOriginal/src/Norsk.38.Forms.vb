@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.38.vb; they wait for types not in the build: rptNoTRefusjon191, rptNoTRefusjon192 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.38.vb; they wait for the forms/reports rptNoTRefusjon191, rptNoTRefusjon192 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports Microsoft.VisualBasic.Compatibility
 Imports ADODB
 Imports OPUS.UI.General.PrintUI

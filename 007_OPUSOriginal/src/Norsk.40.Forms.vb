@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.40.vb; they wait for types not in the build: rptNoTRefusjon201, rptNoTRefusjon202 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.40.vb; they wait for the forms/reports rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport; what stands nowhere: Kassa.
 Imports OPUS.Rome
 Imports OPUS.Rome.Service
 Imports OPUS.UI.General

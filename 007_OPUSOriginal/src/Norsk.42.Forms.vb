@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.42.vb; they wait for types not in the build: rptNoTRefusjon201, rptNoTRefusjon202 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.42.vb; they wait for the forms/reports Teeth, rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports System.Data.SqlClient
 Imports OPUS.UI.General
 Imports OPUS.BusinessLogic

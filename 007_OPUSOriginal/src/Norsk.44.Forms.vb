@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.44.vb; they wait for types not in the build: rptNoTRefusjon201, rptNoTRefusjon202 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.44.vb; they wait for the forms/reports rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef24, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport; what stands nowhere: FirstName.
 Imports System.Math
 Imports System.Drawing
 Imports System.Windows.Forms

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.45.vb; they wait for types not in the build: rptNoTSamleregning13 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.45.vb; they wait for the forms/reports rptNoTSamleregning13 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
 Imports Rallavik.BusinessLogic
 Imports System.Security.Cryptography
 Imports OPUS.Builders

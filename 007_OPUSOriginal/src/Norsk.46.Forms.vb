@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.46.vb; they wait for types not in the build: rptNoTSamleregning14 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.46.vb; they wait for the forms/reports rptNoTSamleregning14 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
 Imports ADODB
 Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

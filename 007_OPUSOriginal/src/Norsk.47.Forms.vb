@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.47.vb; they wait for types not in the build: rptNoTSamleregning16 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.47.vb; they wait for the forms/reports rptNoTSamleregning16 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports System.Drawing.Printing

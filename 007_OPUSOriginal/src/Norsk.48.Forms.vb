@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.48.vb; they wait for types not in the build: rptNoTSamleregning17 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.48.vb; they wait for the forms/reports rptNoTSamleregning17 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
 Imports System.Data.SqlClient
 Imports OPUS.Original.JOURNAL1
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

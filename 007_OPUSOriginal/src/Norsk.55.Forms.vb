@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.55.vb; they wait for types not in the build: rptNoTSamleregning20 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.55.vb; they wait for the forms/reports rptNoTSamleregning20 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord; what stands nowhere: Pasient.
 Imports Microsoft.VisualBasic.Compatibility
 Imports Rallavik.BusinessLogic
 Imports OPUS.UI.General

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.56.vb; they wait for types not in the build: frmNOTrygdRegning (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.56.vb; they wait for the forms/reports frmNOTrygdRegning (issues 14, 15).
 Imports OPUS.Helfo
 Imports System.Linq
 

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk2.vb; they wait for types not in the build: rptNoTSamleregning20 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk2.vb; they wait for the forms/reports rptNoTSamleregning20 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module Norsk

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of NorskTrygd.vb; they wait for types not in the build: rptNoTRefusjon201, rptNoTRefusjon202 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of NorskTrygd.vb; they wait for the forms/reports rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef24, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport, Refund.
 Imports System.Data.SqlClient
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of OpusPosPay.vb; they wait for types not in the build: SetPosRef, pppSendRequest (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of OpusPosPay.vb; they wait for members of left-out code SetPosRef, pppSendRequest.
 Imports PPPCOMSERVERLib
 Imports System.Data.SqlClient
 Imports System.Timers

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of OpusPosPay.vb; they need what stands nowhere in the build: ConfigConstants, Day (see the project file).
+' Left out: members moved unchanged out of OpusPosPay.vb; they wait for members of left-out code PurchaseManual; what stands nowhere: ConfigConstants, Day.
 Imports PPPCOMSERVERLib
 Imports System.Data.SqlClient
 Imports System.Timers

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of OpusSpectra.vb; they wait for types not in the build: frmSpectra (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of OpusSpectra.vb; they wait for the forms/reports frmSpectra (issues 14, 15).
 Imports System.Runtime.InteropServices
 Imports OPUS.UI.General
 Imports VB = Microsoft.VisualBasic

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of REGNSKAP.vb; they wait for types not in the build: VisErr (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of REGNSKAP.vb; they wait for the left-out code they call.
 
 Partial Module REGNSKAP
     ''' <summary>

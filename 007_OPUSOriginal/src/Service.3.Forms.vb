@@ -1,5 +1,5 @@
 Option Explicit On
-' Left out: members moved unchanged out of Service.3.vb; they wait for types not in the build: frmTannlegevakt (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Service.3.vb; they wait for the forms/reports frmTannlegevakt (issues 14, 15); members of left-out code PrintPatientInfo.
 Imports OPUS.UI.General.PrintUI
 
 Partial Class Service

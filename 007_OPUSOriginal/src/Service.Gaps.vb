@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Service.vb; they need what stands nowhere in the build: ExportDGXL, GetAutoReadSettings, PayTerminalState.opusPayTerminal_ConnectedConcrete, Public Function MakeDate, SkrivNoTrygdRegnOrto, opusPayTerminalResult.opusPayResult_Successful (see the project file).
+' Left out: members moved unchanged out of Service.vb; they wait for members of left-out code SkrivNoTrygdRegnOrto; what stands nowhere: ExportDGXL, GetAutoReadSettings, MakeDate.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
@@ -78,83 +78,6 @@ ErrorHandler:
 
     End Function
 
-    ''' <summary>
-    ''' Returns Nothing for legacy POSPay/Spectra clients and when no terminal is configured. A
-    ''' newly created and opened terminal is returned only for other types, and only when
-    ''' activeBusinessChanged is True.
-    ''' </summary>
-    <Obsolete("Obsolete due to scenario #3730 (OPUS 7.1)")> _
-    Function ConnectPayTerminal(ByVal activeBusinessChanged As Boolean, ByRef currentTerminal As BusinessLogic.Entities.PayTerminal) As BusinessLogic.Entities.PayTerminal Implements BusinessLogic.Interfaces.IClassicService.ConnectPayTerminal
-        Dim retVal As BusinessLogic.Entities.PayTerminal = Nothing
-
-        Try
-
-            ' FindPayTerminal can also insert terminal rows and clear the registry client setting,
-            ' so this call has side effects beyond the lookup.
-            Dim typeProg As String = FindPayTerminal() 'fn uses LinkFields - which also is checked.
-            If typeProg = "POSPay" Or typeProg = "Spectra" Then
-                If pp Is Nothing Then
-                    ' TestCAT runs only while pp is Nothing. In both cases this branch returns
-                    ' Nothing.
-                    TestCAT(typeProg)
-                    retVal = Nothing ' this is used to indicate to the UI that an old type of pay term is connected
-                End If
-
-            ElseIf typeProg = "None" Or typeProg = "" Then
-                retVal = Nothing ' used to indicate that there is no pay term or an old type of pay term connected
-            Else
-
-                ' With an unchanged business, the result is Nothing and the current terminal is
-                ' left as it is.
-                If activeBusinessChanged Then
-                    ' Close current pay terminal
-                    If Not currentTerminal Is Nothing Then
-                        ' Only a terminal in the connected state is closed. In any other state it
-                        ' is just dropped.
-                        If currentTerminal.State = BusinessLogic.Entities.PayTerminalBase.PayTerminalState.opusPayTerminal_ConnectedConcrete Then
-                            currentTerminal.Close()
-                        End If
-                        ' currentTerminal is ByRef, so clearing it also clears the caller's
-                        ' reference, together with the shared objPayTerminal.
-                        currentTerminal = Nothing
-                        objPayTerminal = Nothing
-                    End If
-                    ' Create new pay terminal. This is done as a common function in  BusinessLogic.Controllers.PayTerminalController.CreatePayTerminal
-                    retVal = BusinessLogic.Controllers.PayTerminalController.CreatePayTerminal([Global].OpusGlobal.Instance.ActiveBusiness.ActorID, [Global].OpusGlobal.Instance.ActiveCustomer.ActorID, Nothing)
-                    ' Open pay terminal
-                    If retVal.Open() <> 0 Then
-                        ' A non-zero result from Open means the connect failed. The terminal
-                        ' object is still returned.
-                        MsgBox(ProjectResources.PayTerminal_ErrorConnectingToConfiguredPayTerminal)
-                    Else
-                        ' Lets pending window messages run before the error code, status and state
-                        ' are read.
-                        Application.DoEvents()
-                        ' Inform the user of error or non error connecting to the pay terminal.
-                        If retVal.getLastErrorCode > 0 Then
-                            Dim msg As String = retVal.getLastErrorText
-                            msg = "Error connecting to pay terminala; " & msg
-                            MsgBox(msg)
-                        End If
-                        ' The status and state checks are independent of each other and of the
-                        ' error code, so one failed open can show up to three messages.
-                        If retVal.Status <> BusinessLogic.Entities.PayTerminalBase.opusPayTerminalResult.opusPayResult_Successful Then
-                            MsgBox("Error opening pay terminal")
-                        End If
-                        If retVal.State <> BusinessLogic.Entities.PayTerminalBase.PayTerminalState.opusPayTerminal_ConnectedConcrete Then
-                            MsgBox("Error opening pay terminal")
-                        End If
-                    End If
-
-
-                End If
-            End If
-
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-        Return retVal
-    End Function
 
     ''' <summary>
     ''' Forwards to the auto-reader payment split with the shared auto-read settings. The three

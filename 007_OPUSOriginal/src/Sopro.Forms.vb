@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Sopro.vb; they wait for types not in the build: GlbXRayLink, PersonalNumber (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Sopro.vb; they wait for members of left-out code DdeCallback, Flush, PersonalNumber, modDigitalNorrador.
 Imports ADODB
 Imports System.Runtime.InteropServices
 Imports System.Drawing.Imaging

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Svensk.2.2.vb; they wait for types not in the build: UiTandenMain (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Svensk.2.2.vb; they wait for members of left-out code pAterforJournal; what stands nowhere: UiTandenMain.
 Imports OPUS.UI.General
 Imports OPUS.Data.Main
 Imports OPUS.DataAccess.Dental

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Svensk.2.vb; they wait for types not in the build: TVRBasProtProt65 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Svensk.2.vb; they wait for members of left-out code TVRBasProtProt65.
 Imports ADODB
 Imports Rallavik.BusinessLogic
 Imports System.Data.SqlClient

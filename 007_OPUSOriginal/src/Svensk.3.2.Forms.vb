@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Svensk.3.2.vb; they wait for types not in the build: TVRBasProtProt65 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Svensk.3.2.vb; they wait for members of left-out code TVRBasProtProt65, TVRTypeOfCalculation; what stands nowhere: Day, MakeDate.
 Imports ADODB
 
 Partial Module Svensk

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Svensk.6.vb; they wait for types not in the build: rptSEPreRequest, rptSEPreRequestCost (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Svensk.6.vb; they wait for the forms/reports rptSEPreRequest, rptSEPreRequestCost (issues 14, 15); members of left-out code PrintReport, SettX, TVRBasProtProt65; what stands nowhere: MakeDate.
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.FileIO
 Imports OPUS.UI.General

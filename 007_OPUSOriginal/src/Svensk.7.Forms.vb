@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Svensk.7.vb; they wait for types not in the build: TVRBasProtProt65 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Svensk.7.vb; they wait for members of left-out code TVRBasProtProt65.
 Imports ADODB
 Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

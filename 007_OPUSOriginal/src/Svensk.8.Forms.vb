@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Svensk.8.vb; they wait for types not in the build: SetMakulerat (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Svensk.8.vb; they wait for members of left-out code SetMakulerat.
 Imports ADODB
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General

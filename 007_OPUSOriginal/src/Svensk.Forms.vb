@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Svensk.vb; they wait for types not in the build: GetCompensationSumTVR2008, TVRBasProtProt65 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Svensk.vb; they wait for members of left-out code SkapaIngaendeHKFakt, TVRBasProtProt65.
 Imports OPUS.UI.General
 Imports OPUS.[Global]
 

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Svensk.vb; they need what stands nowhere in the build: PatientHandler.FkPatientData (see the project file).
+' Left out: members moved unchanged out of Svensk.vb; they wait for what stands nowhere: FkPatientData.
 Imports OPUS.UI.General
 Imports OPUS.[Global]
 

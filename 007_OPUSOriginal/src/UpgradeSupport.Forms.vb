@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of UpgradeSupport.vb; they wait for types not in the build: UIMain (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of UpgradeSupport.vb; they wait for members of left-out code Dimaxis, SendMessage, StartCustomLink, StartXVa3, XRayVision; what stands nowhere: UIMain.
 Imports OPUS.UI.Main
 Imports Application = System.Windows.Forms.Application
 

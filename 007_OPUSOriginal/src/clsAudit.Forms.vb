@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of clsAudit.vb; they wait for types not in the build: frmAdminAuditDB, frmQueryAuditDB (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of clsAudit.vb; they wait for the forms/reports frmAdminAuditDB, frmQueryAuditDB (issues 14, 15).
 Imports OPUS.[Global]
 Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

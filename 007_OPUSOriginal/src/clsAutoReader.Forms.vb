@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of clsAutoReader.vb; they wait for types not in the build: CreateInterestInvoice (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of clsAutoReader.vb; they wait for members of left-out code CreateInterestInvoice.
 Imports OPUS.UI.General
 Imports OPUS.Global
 Imports OPUS.UXL

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of clsKelaTVR.vb; they wait for types not in the build: rptFiKelaSV126, rptFiKelaSV3SHS (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of clsKelaTVR.vb; they wait for the forms/reports rptFiKelaSV126, rptFiKelaSV3SHS (issues 14, 15); members of left-out code CompanyName, CreateFinnishSSN, GetCorrectFiKelaSV126ReportVersion, GetCorrectFiKelaSV3SHSReportVersion, GetKela126TreatmentSQLString, GetKela126VisitSQLString, GetKela126XRaySQLString, PrintReport, PrintSv3Reports, Sv3TreatmentIdFilter, modFinsk; what stands nowhere: Hygienist.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class clsKelaTVR

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of clsPerio.vb; they wait for types not in the build: frmJrLinje (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of clsPerio.vb; they wait for the forms/reports frmJrLinje (issues 14, 15); members of left-out code ComputerID, Display, DisplayDeleted, EraseConnection, GetLanguageID, IniConnection2, clsPerio; what stands nowhere: SnomedCTStat.
 Imports OPUS.[Global]
 
 Partial Class clsPerio

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of clsSopro.vb; they wait for types not in the build: GlbXRayLink (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of clsSopro.vb; they wait for the left-out code they call.
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General
 

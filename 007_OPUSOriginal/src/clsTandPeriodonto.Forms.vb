@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of clsTandPeriodonto.vb; they wait for types not in the build: ParodGraph (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of clsTandPeriodonto.vb; they wait for the forms/reports ParodGraph (issues 14, 15).
 Imports log4net
 
 Partial Class clsCoordinates

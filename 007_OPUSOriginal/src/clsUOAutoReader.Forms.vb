@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of clsUOAutoReader.vb; they wait for types not in the build: frmAutoRead, frmAutoReadReports (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of clsUOAutoReader.vb; they wait for the forms/reports frmAutoRead, frmAutoReadReports (issues 14, 15); members of left-out code CreateInterestInvoice.
 Imports OPUS.UI.General
 Imports OPUS.UI.Main
 

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of clsUOPeriodontal.vb; they wait for types not in the build: frmPeriodontal (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of clsUOPeriodontal.vb; they wait for the forms/reports frmPeriodontal (issues 14, 15); members of left-out code EnumToothSystem, EraseConnection, GetCustomerInfo.
 
 Partial Class clsUOPeriodontal
     ''' <summary>

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of clsUOPreDefText.vb; they wait for types not in the build: frmPreDefText (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of clsUOPreDefText.vb; they wait for the forms/reports frmPreDefText (issues 14, 15).
 Imports ADODB
 Imports OPUS.UI.General
 

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modAReports.vb; they wait for types not in the build: rptAbonnemang (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modAReports.vb; they wait for members of left-out code FinnPoststed, PrintReport, modAReports; what stands nowhere: Day.
 
 Partial Module modAReports
     Public Sub PrintAb(ByRef AbID As Integer)

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modAutoReader.vb; they wait for types not in the build: frmAutoRead (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modAutoReader.vb; they wait for the forms/reports frmAutoRead, rptAutoRead (issues 14, 15); members of left-out code BAutoReadHeaders, DisplayErrorMessage, FileCreatedDate, FileNo, FileReadDate, GetRemitFileLines, IdentifySection, IdentifySystem, LogEndedAutoReading, LogInfo, PaymentFileSystem, ReadHeaderInfo, ReadRecord, ReadSection, SaveData, System_Renamed, UpdateFileStatus, modAutoReader; what stands nowhere: MakeDate.
 Imports System.IO
 Imports log4net.Config
 Imports log4net

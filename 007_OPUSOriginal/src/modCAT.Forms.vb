@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modCAT.vb; they wait for types not in the build: Journal, frmPosPayCardSelection, rptKvittering, rptMinikvittering, rptShopReceipt (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modCAT.vb; they wait for the forms/reports Journal, rptMinikvittering, rptShopReceipt (issues 14, 15); members of left-out code FinnPoststed, PasVelg, PrintReport, Purchase, PurchaseManual, Refund, SetPosRef.
 Imports OPUS.UI.General
 Imports OPUS.UI.Main
 Imports OPUS.[Global]

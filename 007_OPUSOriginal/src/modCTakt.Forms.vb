@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modCTakt.vb; they wait for types not in the build: VisErr (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modCTakt.vb; they wait for members of left-out code CreatePersonalNumber, PASIENT.
 Imports Microsoft.Win32
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 

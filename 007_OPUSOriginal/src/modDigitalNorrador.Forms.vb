@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modDigitalNorrador.VB; they wait for types not in the build: UI (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modDigitalNorrador.vb; they wait for members of left-out code CDR, CliniView, Dimaxis, ExecDDEMessage, Onyx, Password, PokeDDEMessage, SendMessage, SendOLEMessage, Sidexis, Start, StartAnthosImage, StartCarestream, StartCustomLink, StartDigident, StartDigora, StartFacad, StartImageBank, StartOrthoAnalyzer, StartQV, StartRayMage, StartXVa3, VQMessage, XRayLinkIdx, XRayLinkIndex ....
 Imports OPUS.BusinessLogic.DA
 Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

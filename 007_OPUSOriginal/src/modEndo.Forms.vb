@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modEndo.vb; they wait for types not in the build: rptEndo (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modEndo.vb; they wait for members of left-out code CreatePersonalNumber, FinnPoststed, GetToothName, KommNavnAvKommnr, PASIENT, PrintEpicrisisEndo, PrintEpicrisisTrauma, PrintReport.
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General
 

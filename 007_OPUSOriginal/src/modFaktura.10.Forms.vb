@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.10.vb; they wait for types not in the build: GetJawText, GetToothNoJaw, MakeInvoicingReferenceNumber, PrintTVRLinesToFile (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.10.vb; they wait for members of left-out code GetJawText, GetToothNoJaw, MakeInvoicingReferenceNumber, PrintTVRLinesToFile.
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modFaktura.12.vb; they wait for types not in the build: rptDPurring (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.12.vb; they wait for the forms/reports rptDPurring (issues 14, 15); members of left-out code FinnPoststed, FinnTekst, PrintFInvoice, PrintReport.
 Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 

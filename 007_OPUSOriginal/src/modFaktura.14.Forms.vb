@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modFaktura.14.vb; they wait for types not in the build: rptFFaktura (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.14.vb; they wait for members of left-out code FinnTekst, PrintFGatheredInvoices_SV132, PrintFGatheredInvoices_SV3, PrintReport.
 Imports System.Data.SqlClient
 Imports TSystem.Common
 Imports OPUS.UI.General

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.15.vb; they wait for types not in the build: rptFSamling (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.15.vb; they wait for members of left-out code PrintReport, PrintSv3Reports, modFinsk.
 Imports OPUS.UI
 Imports OPUS.UI.General
 Imports OPUS.Data

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.16.vb; they wait for types not in the build: rptSamling99 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.16.vb; they wait for the forms/reports rptSamling99 (issues 14, 15); members of left-out code FinnPoststed, PlombenOK, PrintReport, PrintTVRToFile.
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General

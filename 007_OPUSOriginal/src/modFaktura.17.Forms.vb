@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.17.vb; they wait for types not in the build: frmInterestInvoice (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.17.vb; they wait for members of left-out code PrintFaktura, PrintFakturaIs, PrintInvoice.
 Imports ADODB
 Imports Rallavik.AutoReader
 Imports OPUS.UI.General

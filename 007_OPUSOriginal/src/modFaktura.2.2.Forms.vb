@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modFaktura.2.2.vb; they wait for types not in the build: rptIsDelFaktura (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.2.2.vb; they wait for the forms/reports rptIsDelFaktura (issues 14, 15); members of left-out code FinnTekst, PrintReport; what stands nowhere: Day.
 Imports Infragistics.Win.UltraWinGrid
 Imports OPUS.Data
 Imports OPUS.Data.Main

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.2.vb; they wait for types not in the build: rptSPurring (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.2.vb; they wait for the forms/reports rptSPurring (issues 14, 15); members of left-out code GenerateReportTextQuery, GetFSkattesedelText, MakeOCR, PrintReport.
 Imports ActiveReports.Export.Pdf
 Imports OPUS.Resources
 Imports OPUS.BUS.ERecept

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.2.vb; they need what stands nowhere in the build: Languages, MinorApplicationType.OPUSKunde (see the project file).
+' Left out: members moved unchanged out of modFaktura.2.vb; they wait for what stands nowhere: OPUSKunde.
 Imports ActiveReports.Export.Pdf
 Imports OPUS.Resources
 Imports OPUS.BUS.ERecept

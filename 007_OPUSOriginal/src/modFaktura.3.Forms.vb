@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.3.vb; they wait for types not in the build: rptFaktura (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.3.vb; they wait for the forms/reports rptFaktura (issues 14, 15); members of left-out code FinnTekst, PrintReport.
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports Microsoft.VisualBasic.Compatibility

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.4.2.vb; they wait for types not in the build: rptSDelfaktura, rptSPurring_KI (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.4.2.vb; they wait for the forms/reports rptSDelfaktura, rptSPurring_KI (issues 14, 15); members of left-out code CompanyName, CreatePersonalNumber, FinnTekst, GenerateReportTextQuery, GetFSkattesedelText, MakeOCR, PASIENT, PrintReport; what stands nowhere: Day.
 Imports OPUS.UI.General
 Imports OPUS.[Global]
 Imports log4net

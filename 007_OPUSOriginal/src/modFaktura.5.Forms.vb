@@ -1,5 +1,5 @@
 Option Strict Off
-' Left out: members moved unchanged out of modFaktura.5.vb; they wait for types not in the build: rptSDelfaktura, rptSDelfaktura_KI, rptSFaktura_KI, rpt_TextToParentOf (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.5.vb; they wait for the forms/reports rptFaktura, rptSDelfaktura, rptSDelfaktura_KI, rptSFaktura_KI (issues 14, 15); members of left-out code CreatePersonalNumber, FinnTekst, Flater, GetFSkattesedelText, MakeOCR, PASIENT, PrintReport, PrintSDelBankFaktura; what stands nowhere: Day.
 Imports OPUS.Data
 Imports OPUS.BusinessLogic.DA
 Imports System.Data.Common

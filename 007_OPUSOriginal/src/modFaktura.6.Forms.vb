@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modFaktura.6.vb; they wait for types not in the build: rptIsFaktura, rptIsGreidslusedill (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.6.vb; they wait for the forms/reports rptFaktura, rptIsFaktura, rptIsGreidslusedill (issues 14, 15); members of left-out code CreatePersonalNumber, FinnTekst, PrintReport; what stands nowhere: FirstName, LastName.
 Imports Microsoft.VisualBasic.DateAndTime
 Imports OPUS.UI.General
 Imports OPUS.[Global]

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modFaktura.6.vb; they need what stands nowhere in the build: LanguageCode, MinorApplicationType.Faktura (see the project file).
+' Left out: members moved unchanged out of modFaktura.6.vb; they wait for what stands nowhere: LanguageCode.
 Imports Microsoft.VisualBasic.DateAndTime
 Imports OPUS.UI.General
 Imports OPUS.[Global]

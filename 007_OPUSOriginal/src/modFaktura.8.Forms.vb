@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.8.vb; they wait for types not in the build: rptSPurring_KI (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.8.vb; they wait for the forms/reports rptSPurring, rptSPurring_KI (issues 14, 15); members of left-out code CompanyName, GenerateReportTextQuery, GetFSkattesedelText, MakeOCR, PrintReport, PrintSBankPurringKI.
 Imports ADODB
 Imports DataDynamics.ActiveReports
 Imports Microsoft.VisualBasic.Compatibility

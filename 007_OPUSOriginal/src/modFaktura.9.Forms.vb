@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.9.vb; they wait for types not in the build: rptIsKvittering, rptIsMinikvittering, rptMinikvittering, rptTVR99 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.9.vb; they wait for the forms/reports rptIsKvittering, rptIsMinikvittering, rptMinikvittering, rptTVR99 (issues 14, 15); members of left-out code HentRapportTekst, PrintReport, PrintTVRLines.
 Imports VB = Microsoft.VisualBasic
 Imports System.IO
 Imports Microsoft.VisualBasic.Compatibility

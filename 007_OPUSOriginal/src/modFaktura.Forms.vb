@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modFaktura.vb; they wait for types not in the build: rptDelFaktura, rptFakturaOversikt (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFaktura.vb; they wait for the forms/reports rptDelFaktura (issues 14, 15); members of left-out code FinnTekst, PrintReport; what stands nowhere: Day.
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General
 

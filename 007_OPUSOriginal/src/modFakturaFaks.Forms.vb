@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFakturaFaks.vb; they wait for types not in the build: rptPurring (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFakturaFaks.vb; they wait for members of left-out code CompanyName, GenerateReportTextQuery, PrintReport.
 Imports ADODB
 Imports System.Data.SqlClient
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFinsk.vb; they wait for types not in the build: EArchiveFunctions, Sv127Report, rptFiSV3_1015 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modFinsk.vb; they wait for the forms/reports Journal, Sv127Report, rptFDoctorCertificate, rptFDoctorCertificate2, rptFiKelaSV126, rptFiKelaSV126_1015, rptFiKelaSV127, rptFiKelaSV127_0117, rptFiKelaSV3SHS, rptFiKelaSV3SHS_1015 (issues 14, 15); members of left-out code CreateFinnishSSN, FromDateToUseKelaReportVersion0117, FromDateToUseKelaReportVersion1015, PrintInvoice, PrintReport, SettX, modFinsk; what stands nowhere: Day, EArchiveFunctions, rptFiSV3_1015.
 Imports ADODB
 Imports DataDynamics.ActiveReports
 Imports Rallavik.UI.ExtendedTreeView

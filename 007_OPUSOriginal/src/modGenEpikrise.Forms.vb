@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modGenEpikrise.vb; they wait for types not in the build: rptGenEpikrise (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modGenEpikrise.vb; they wait for the forms/reports rptGenEpikrise (issues 14, 15); members of left-out code CreatePersonalNumber, KommNavnAvKommnr, PASIENT, PrintEpicrisisGeneral, PrintReport.
 Imports OPUS.UI.General
 
 Partial Module modGenEpikrise

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modGeneral.vb; they wait for types not in the build: rptAutoRead (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modGeneral.vb; they wait for the forms/reports rptAutoRead (issues 14, 15).
 Imports OPUS.UI.General
 
 Partial Module modGeneral

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modKjOrt.vb; they wait for types not in the build: frm_KjeveOrt, rptJournalLists, rptKjOrtBehAvtale, rptKjOrtTilbakemeld (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modKjOrt.vb; they wait for the forms/reports frm_KjeveOrt, rptJournalLists, rptKjOrtBehAvtale, rptKjOrtTilbakemeld (issues 14, 15); members of left-out code CompanyName, ComputerID, CreatePersonalNumber, HentRapportTekst, PASIENT, PrintReport, TypeOfCoin; what stands nowhere: DoRefreshDentalForms, Kassa.
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.Kassa
 

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modPerio.vb; they wait for types not in the build: frmJrLinje (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modPerio.vb; they wait for the forms/reports frmJrLinje (issues 14, 15); members of left-out code CheckLogOutState, Flush, clsPerio, modPerio.
 Imports ADODB
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modPrintOuts.vb; they wait for types not in the build: HenvNy, frm_Tekniker, frm_TraumeD, frm_TraumeU, frm_rptEndo, frm_rptJournal, rptPatientInfo (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modPrintOuts.vb; they wait for the forms/reports HenvNy, frm_Tekniker, frm_TraumeD, frm_TraumeU, rptPatientInfo (issues 14, 15); members of left-out code CreatePersonalNumber, OpusSetting, PatOnWaitingList, PatShortNotice, PrintEndo, PrintEpicrisis2, PrintParod, PrintReport.
 Imports System.Data.SqlClient
 Imports OPUS.BusinessLogic
 Imports OPUS.Data.Main

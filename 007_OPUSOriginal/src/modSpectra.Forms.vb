@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modSpectra.vb; they wait for types not in the build: frmSpectra (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modSpectra.vb; they wait for the forms/reports frmSpectra (issues 14, 15).
 
 Partial Module modSpectra
     ''' <summary>

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modTestFile.vb; they wait for types not in the build: frmCreateTestFile (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of modTestFile.vb; they wait for the forms/reports frmCreateTestFile (issues 14, 15).
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module modTestFile

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of svensk.3.vb; they wait for types not in the build: frmSERequest (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of svensk.3.vb; they wait for the forms/reports frmSERequest (issues 14, 15).
 Imports log4net
 Imports System.IO
 Imports OPUS.UI.General

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of svensk.3.vb; they need what stands nowhere in the build: EmployeeRow.FirstName, EmployeeRow.LastName, OPUS.Kassa, Public Function RoundOffAmount (see the project file).
+' Left out: members moved unchanged out of svensk.3.vb; they wait for members of left-out code GetByAccountingID, SieXML, clsAccounts; what stands nowhere: FirstName, Kassa, LastName, RoundOffAmount.
 Imports log4net
 Imports System.IO
 Imports OPUS.UI.General

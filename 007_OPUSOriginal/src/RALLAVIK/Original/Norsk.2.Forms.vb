@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Norsk.2.vb; they wait for types not in the build: rptNoTSamleregning15 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.2.vb; they wait for the forms/reports rptNoTSamleregning15 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord; what stands nowhere: Kassa.
 Imports OPUS.Original
 Imports System.Runtime.InteropServices
 Imports ADODB

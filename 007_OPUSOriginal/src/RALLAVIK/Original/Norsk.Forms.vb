@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of Norsk.vb; they wait for types not in the build: rptNoTRegningOrto, rptNoTRegningOrto07 (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of Norsk.vb; they wait for the forms/reports rptNoTRegningOrto, rptNoTRegningOrto07 (issues 14, 15); members of left-out code KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
 Imports OPUS.Original
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of mod_Print.vb; they wait for types not in the build: rptNAV080704_2019A1, rptNAV080704_2019A2, rptNAV080704_2019A3, rptNAV080704_2019B1, rptNAV080704_2019B2, rptNAV080704_2019B3, rptNAV080704_2019C1, rptNAV080704_2019C2, rptNAV080704_2019C3, rptNAV080704_2019D1, rptNAV080704_2019D2, rptNAV080704_2019DInfo, rpt_NAV080704, rpt_NAV080704B, rpt_NAV080704B2, rpt_NAV080704C, rpt_NAV080704C2, rpt_NAV080704D (forms/reports: issues 14, 15; others: see the project file).
+' Left out: members moved unchanged out of mod_Print.vb; they wait for the forms/reports rptNAV080704_2019A1, rptNAV080704_2019A2, rptNAV080704_2019A3, rptNAV080704_2019B1, rptNAV080704_2019B2, rptNAV080704_2019B3, rptNAV080704_2019C1, rptNAV080704_2019C2, rptNAV080704_2019C3, rptNAV080704_2019D1, rptNAV080704_2019D2, rptNAV080704_2019DInfo, rpt_NAV080704, rpt_NAV080704B, rpt_NAV080704B2, rpt_NAV080704C, rpt_NAV080704C2, rpt_NAV080704D (issues 14, 15); members of left-out code GetBarcode2, GetProviderText, PageType, PrintReport, mod_Print.
 Imports OPUS.Original
 Imports ADODB
 Imports OPUS.UI.General

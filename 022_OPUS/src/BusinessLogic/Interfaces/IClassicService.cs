@@ -11,6 +11,7 @@ namespace OPUS.BusinessLogic.Interfaces
         int GetAndSetLastInvoiceNoReceiptNo(short typeOfNo, bool onlyGet, int setValue);
         string GetGLBString();
         string GetGLBString2();
+        OPUS.BusinessLogic.Entities.PayTerminal ConnectPayTerminal(bool activeBusinessChanged, ref OPUS.BusinessLogic.Entities.PayTerminal currentTerminal);
         /// <summary>
         /// The id picks the business actor whose pay terminal is to be connected.
         /// </summary>
