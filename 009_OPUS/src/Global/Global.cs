@@ -33,7 +33,9 @@ namespace OPUS.Global
         Henvisning = 1,
         // 008's ctrlCommunicationEditor opens the customer search for another recipient with this type; the first
         // commit gives it no value: new.
-        AccessFromMainWindow = 2
+        AccessFromMainWindow = 2,
+        // The name that 007's UpgradeSupport/MainOpus, 006 and 032's frmSearch use for the standard search.
+        Normal = Standard
     }
 
     public enum enumCustomerChangedType

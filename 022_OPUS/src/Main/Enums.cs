@@ -141,7 +141,20 @@ namespace OPUS.Main
         AllCountries = General,
         // The country 053's DB tool sets for itself; the first commit gives it no value: a new bit that no OpusBuild
         // member holds (GetBuild gives Default).
-        US = 0x400000
+        US = 0x400000,
+        // Short names that 049's Application (and 006, 032, 055) read: the same countries.
+        NO = Norway,
+        UK = UnitedKingdom,
+        FI = Finland,
+        // India and Russia (049's Application.Utg1 gives them codes 8 and 9): no value in the first commit, new bits
+        // that no OpusBuild flag uses.
+        IN = 0x800000,
+        RU = 0x1000000,
+        // Names that 007's UpgradeSupport and BPerios use: Sverige and opCOUNTRY_DK are Sweden and Denmark; Holland
+        // (language code 4 in UpgradeSupport.OpusLang) has no value in the first commit: new bit.
+        Sverige = Sweden,
+        opCOUNTRY_DK = Denmark,
+        Holland = 0x2000000
     }
 
     [Serializable]
@@ -156,6 +169,8 @@ namespace OPUS.Main
     public enum InvoicePaymReceiver
     {
         OpusNull = -1,
+        // 049's Worker starts with NaN, the "no value" of OpusNull.
+        NaN = OpusNull,
         OpusNone = 0,
         OpusComp = 1,
         OpusOrg = 2
@@ -185,7 +200,11 @@ namespace OPUS.Main
         Familiy = 8,
         // 039's two frmAvstämning copies test Kassa and SMS in the same place (comment limit 27): one type; stands nowhere; value new.
         Kassa = 9,
-        SMS = Kassa
+        SMS = Kassa,
+        // Edition versions that 049's Application.Utg1 tells apart (V1 gives edition 1/5, V2 edition 2/6); no value
+        // in the first commit: new.
+        V1 = 10,
+        V2 = 11
     }
 
     [Serializable]
@@ -200,7 +219,12 @@ namespace OPUS.Main
         // Written from 056's frmOPUS (Translate, SetPermissions): UniversityApp is University; SkuespillerEngine an
         // unused bit, new.
         UniversityApp = University,
-        SkuespillerEngine = 16
+        SkuespillerEngine = 16,
+        // Minor types that 049's Application.Utg2 asks for; no value in the first commit: new bits.
+        ConnectOpus = 128,
+        Practica = 32,
+        // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
+        OrdinationDoctor = 64
     }
 
     [Serializable]
@@ -334,7 +358,11 @@ namespace OPUS.Main
         Edit = Modify,
         Print = -32768, // the top bit of the short
         // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
-        New = Create
+        New = Create,
+        // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
+        Update = Modify,
+        // 007's UpgradeSupport asks for the write right under its Norwegian name.
+        SKRIVE = WRITE
     }
 
     [Serializable]
