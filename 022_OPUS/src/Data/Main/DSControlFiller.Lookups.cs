@@ -85,17 +85,6 @@ namespace OPUS.Data.Main
             return 0;
         }
 
-        /// <summary>The ActorID of the employee with the licence id; 0 when none (049's Worker.IniWorker).</summary>
-        public int GetEmployeeIDByLicenseID(int employeeLicenseID)
-        {
-            foreach (EmployeeRow row in Employee)
-            {
-                if (row.RowState != DataRowState.Deleted && !row.IsNull("EmployeeLicenseID") && row.EmployeeLicenseID == employeeLicenseID)
-                    return row.ActorID;
-            }
-            return 0;
-        }
-
         /// <summary>The ActorID of the business with the licence id whose licence is active; 0 when none.</summary>
         public int GetBusinessActorIDByActiveLicense(int businessLicenseID)
         {
