@@ -4,9 +4,9 @@ using System.Data;
 namespace OPUS.Rome.Service
 {
 	/// <summary>
-	/// Grid array helper backed by a DataTable. Only indexing, appending, Clear, ReDim and
-	/// single-row delete touch the data. Most other members do nothing and return 0, null or
-	/// nothing.
+	/// Grid array helper backed by a DataTable. Only indexing, appending, Clear, ReDim,
+	/// single-row delete and QuickSort touch the data. Most other members do nothing and return 0,
+	/// null or nothing.
 	/// </summary>
 	public class OPUSXarrayDB
 	{
@@ -117,9 +117,62 @@ namespace OPUS.Rome.Service
 			get{return this._dataTable;}
 		}
 
+		/// <summary>
+		/// Sorts the rows iRowStart..iRowEnd by the keys in pp, given in threes (column, XORDER, XTYPE) as 007's callers
+		/// pass them; an end past the last row (callers pass UpperBound) stops at the last row. Number and date types
+		/// compare by value, XTYPE_STRINGCASESENSITIVE by ordinal, the others as text ignoring case; equal rows keep
+		/// their order.
+		/// </summary>
 		public virtual void QuickSort(int iRowStart, int iRowEnd, params object[] pp)
         {
+			int last = Math.Min(iRowEnd, this._dataTable.Rows.Count - 1);
+			if (iRowStart < 0 || last <= iRowStart)
+				return;
+			System.Collections.Generic.List<object[]> rows = new System.Collections.Generic.List<object[]>();
+			for (int i = iRowStart; i <= last; i++)
+				rows.Add(this._dataTable.Rows[i].ItemArray);
+			System.Collections.Generic.List<int> order = new System.Collections.Generic.List<int>();
+			for (int i = 0; i < rows.Count; i++)
+				order.Add(i);
+			order.Sort((a, b) =>
+			{
+				for (int k = 0; k < pp.Length; k += 3)
+				{
+					int col = Convert.ToInt32(pp[k]);
+					XORDER dir = k + 1 < pp.Length ? (XORDER)Convert.ToInt32(pp[k + 1]) : XORDER.XORDER_ASCEND;
+					XTYPE type = k + 2 < pp.Length ? (XTYPE)Convert.ToInt32(pp[k + 2]) : XTYPE.XTYPE_DEFAULT;
+					int c = CompareCells(rows[a][col], rows[b][col], type);
+					if (c != 0)
+						return dir == XORDER.XORDER_DESCEND ? -c : c;
+				}
+				return a.CompareTo(b);
+			});
+			for (int j = 0; j < order.Count; j++)
+				this._dataTable.Rows[iRowStart + j].ItemArray = rows[order[j]];
         }
+
+		private static int CompareCells(object x, object y, XTYPE type)
+		{
+			string sx = Convert.ToString(x), sy = Convert.ToString(y);
+			switch (type)
+			{
+				case XTYPE.XTYPE_BYTE: case XTYPE.XTYPE_CURRENCY: case XTYPE.XTYPE_DOUBLE: case XTYPE.XTYPE_INTEGER:
+				case XTYPE.XTYPE_LONG: case XTYPE.XTYPE_SINGLE: case XTYPE.XTYPE_NUMBER:
+					double dx, dy;
+					double.TryParse(sx, out dx);
+					double.TryParse(sy, out dy);
+					return dx.CompareTo(dy);
+				case XTYPE.XTYPE_DATE:
+					DateTime tx, ty;
+					DateTime.TryParse(sx, out tx);
+					DateTime.TryParse(sy, out ty);
+					return tx.CompareTo(ty);
+				case XTYPE.XTYPE_STRINGCASESENSITIVE:
+					return string.CompareOrdinal(sx, sy);
+				default:
+					return string.Compare(sx, sy, StringComparison.CurrentCultureIgnoreCase);
+			}
+		}
 
 		public virtual void Get(int iRow, int iColumn, ref object pVal)
         {
