@@ -1,6 +1,5 @@
-// Main's patient export/import members, moved here unchanged from Main.cs: they call 070 DBManager's
-// getExportData/ImportData, which wait for the export's typed DataSet DSData (its columns are not in the first commit).
-// Left out of the build until then.
+// Main's patient export/import members, moved here unchanged from Main.cs while 070 DBManager's
+// getExportData/ImportData waited for the export's typed DataSet DSData; they build again as this piece of Main.
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -1,6 +1,5 @@
-// MainWebService's special-function, patient export/import and ConvertClassicBinToRomeLicense wrappers, moved here
-// unchanged from MainWebservice.cs: the 019 Main members they call are left out (see 019's Main.Supply.cs,
-// Main.ExportImport.cs, Main.License.cs). Left out of the build until those build.
+// MainWebService's special-function and ConvertClassicBinToRomeLicense wrappers, moved here unchanged from
+// MainWebservice.cs: the 019 Main members they call are left out (see 019's Main.Supply.cs, Main.License.cs). Left out of the build until those build.
 using System;
 using System.Collections.Generic;
 using OPUS.Data.Main;
@@ -61,29 +60,6 @@ namespace OPUS.WebService
             }
         }
 
-        public System.Data.DataSet GetExportData(List<int> actors, List<int> employees, List<int> businesses, bool journal, bool health, bool recall, bool booking, OPUS.General.OpusDelegates.WriteProgressInfo progressInfo)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.GetExportData(actors, employees, businesses, journal, health, recall, booking, progressInfo);
-        }
 
-        public System.Data.DataSet GetExportData(int actorID, bool journal, bool health, bool recall)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.GetExportData(actorID, journal, health, recall);
-        }
-
-        public System.Data.DataSet ImportData(int newRecallEmployeeID, string actorstring, System.Data.DataSet dsToImport, int newEmployeeID,
-            int newBusinessID, string appVer, OPUS.Main.OpusBuild build, int userID, bool healthData, bool journalData, bool recallData, bool bookingData,
-            bool preserveCustomerNo, OPUS.General.OpusDelegates.WriteProgressInfo progressInfo, ref bool importError)
-        {
-            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
-            mainFacade.LoginInfo = this.LoginInfo;
-            return mainFacade.ImportData(newRecallEmployeeID, actorstring, dsToImport, newEmployeeID,
-                newBusinessID, appVer, build, userID, healthData, journalData, recallData, bookingData,
-                preserveCustomerNo, progressInfo, ref importError);
-        }
     }
 }

@@ -363,6 +363,16 @@ namespace OPUS.WebService
             return mainFacade.SaveUserGroup(dataSet);
         }
 
+        public System.Data.DataSet ImportData(int newRecallEmployeeID, string actorstring, System.Data.DataSet dsToImport, int newEmployeeID,
+            int newBusinessID, string appVer, OPUS.Main.OpusBuild build, int userID, bool healthData, bool journalData, bool recallData, bool bookingData,
+            bool preserveCustomerNo, OPUS.General.OpusDelegates.WriteProgressInfo progressInfo, ref bool importError)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.ImportData(newRecallEmployeeID, actorstring, dsToImport, newEmployeeID,
+                newBusinessID, appVer, build, userID, healthData, journalData, recallData, bookingData,
+                preserveCustomerNo, progressInfo, ref importError);
+        }
 
         public int GetCurrentDBVer()
         {
@@ -406,6 +416,19 @@ namespace OPUS.WebService
             }
         }
 
+        public System.Data.DataSet GetExportData(List<int> actors, List<int> employees, List<int> businesses, bool journal, bool health, bool recall, bool booking, OPUS.General.OpusDelegates.WriteProgressInfo progressInfo)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.GetExportData(actors, employees, businesses, journal, health, recall, booking, progressInfo);
+        }
+
+        public System.Data.DataSet GetExportData(int actorID, bool journal, bool health, bool recall)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.GetExportData(actorID, journal, health, recall);
+        }
 
         public int GetDBBuild()
         {
