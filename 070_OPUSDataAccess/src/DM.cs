@@ -221,7 +221,11 @@ namespace OPUS.DataAccess
         None = 0,
         Error = 1,
         OK = 2,
-        InProgress = 4
+        InProgress = 4,
+        // 032's frmDbEventsViewer: a row with no status yet is New (None); after a repaired upgrade it sets Warning.
+        // The first commit gives Warning no value: new, the next unused bit.
+        New = None,
+        Warning = 8
     }
 
     /// <summary>
@@ -237,7 +241,10 @@ namespace OPUS.DataAccess
         Warning = 4,
         Information = 8,
         Retried = 16,
-        Solved = 32
+        Solved = 32,
+        // Names 032's frmDbEventsViewer uses: an event with no status yet is New; EventSolved is Solved.
+        New = None,
+        EventSolved = Solved
     }
 
     /// <summary>
