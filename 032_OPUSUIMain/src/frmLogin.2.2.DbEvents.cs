@@ -1,7 +1,5 @@
-// Left out (see OPUS.UI.Main.csproj): DbEventsViewer opens frmDbEventsViewer, which waits for 070's DBEventStatus/DBGenerateStatus
-// names (New, EventSolved, Warning) and its frmDbEventRetry (DBEventType FUNCT_* names, DBManager.UpdatePredefine).
-// Moved unchanged out of frmLogin.2.2.cs; UpdateDB's call goes to the partial declaration in frmLogin.Main.cs (when this
-// piece comes in, its DbEventsViewer(bool) becomes 'partial void').
+// Moved out of frmLogin.2.2.cs; UpdateDB's call goes to the partial declaration in frmLogin.Main.cs, which
+// DbEventsViewer(bool) below implements.
 using System;
 using System.Collections.Generic;
 using System.Collections.Specialized;
@@ -23,7 +21,7 @@ namespace OPUS.UI.Main
             DbEventsViewer(true);
         }
 
-        void DbEventsViewer(bool loginSqlDirect)
+        partial void DbEventsViewer(bool loginSqlDirect)
         {
             try
             {

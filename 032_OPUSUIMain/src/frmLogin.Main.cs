@@ -676,8 +676,7 @@ namespace OPUS.UI.Main
         }
 
         /// <summary>
-        /// Opens the database events viewer (after a failed upgrade); its body (frmLogin.2.2.DbEvents.cs) waits for
-        /// frmDbEventsViewer. Until it comes in, the call does nothing.
+        /// Opens the database events viewer (after a failed upgrade); its body is in frmLogin.2.2.DbEvents.cs.
         /// </summary>
         partial void DbEventsViewer(bool loginSqlDirect);
 
