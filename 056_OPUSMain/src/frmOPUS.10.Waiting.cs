@@ -437,22 +437,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'SelectTeamAndBusinessUI' could not be found
-        private void OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses(object sender, OpusEmployeeBusinessTeamEventArgs e)
-        {
-            int activeOfficeID = _objGlobal.ActiveOffice.OfficeID;
-            SelectTeamAndBusinessUI selectTeamAndBusinessUI = new SelectTeamAndBusinessUI(e.EmployeeID, activeOfficeID);
-            if (selectTeamAndBusinessUI.Display() == DialogResult.OK)
-            {
-                e.BusinessID = selectTeamAndBusinessUI.SelectedBusinessID;
-                e.TeamID = selectTeamAndBusinessUI.SelectedTeamID;
-            }
-            else
-            {
-                e.Cancel = true;
-            }
-        }
-
         // waits for: The name 'FillEmployeeSelector' does not exist in the current context
         private void OpusGlobal_ActiveEmployeeChanged(object sender, EventArgs e)
         {

@@ -133,6 +133,21 @@ namespace OPUS.Main
         {
             RaiseEprescriptionNorwayPollingInfoChanged();
         }
+
+        private void OpusGlobal_ActiveEmployeeLinkedToManyTeamsBusinesses(object sender, OpusEmployeeBusinessTeamEventArgs e)
+        {
+            int activeOfficeID = _objGlobal.ActiveOffice.OfficeID;
+            SelectTeamAndBusinessUI selectTeamAndBusinessUI = new SelectTeamAndBusinessUI(e.EmployeeID, activeOfficeID);
+            if (selectTeamAndBusinessUI.Display() == DialogResult.OK)
+            {
+                e.BusinessID = selectTeamAndBusinessUI.SelectedBusinessID;
+                e.TeamID = selectTeamAndBusinessUI.SelectedTeamID;
+            }
+            else
+            {
+                e.Cancel = true;
+            }
+        }
     }
 
 }

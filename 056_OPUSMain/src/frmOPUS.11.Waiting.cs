@@ -120,7 +120,7 @@ namespace OPUS.Main
                 Application.AddMessageFilter(new UserInactiveMessageFilter(inactivityTime * 60 * 1000)); 
         }
 
-        // waits for: 'DSControlFiller' does not contain a definition for 'GetEmployeeNoByActorID'
+        // waits for: 'DSControlFiller' does not contain a definition for 'GetEmployeeNoByActorID' and no accessible extension method 'GetEmployeeNoByActorID' accepting a first argument of type 'DSControlFiller' could be found
         private void SetRecall()
         {
             try
@@ -185,7 +185,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'FillBusinessSelector'
+        // waits for: 'frmOPUS' does not contain a definition for 'FillBusinessSelector' and no accessible extension method 'FillBusinessSelector' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_BusinessesRefreshed(object sender, System.EventArgs e)
         {
             try
@@ -198,7 +198,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'RefillEmployeeSelector'
+        // waits for: 'frmOPUS' does not contain a definition for 'RefillEmployeeSelector' and no accessible extension method 'RefillEmployeeSelector' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_EmployeesRefreshed(object sender, System.EventArgs e)
         {
             try
@@ -319,65 +319,6 @@ namespace OPUS.Main
             return bRetVal;
         }
 
-        // waits for: The type or namespace name 'frmLogin' could not be found
-        private bool OpusGlobal_EmergencyLogin(int respEmployee_ID)
-        {
-            bool bRetVal = false;
-
-            // The login form is shown in emergency mode, and the supporting employee's id is used
-            // to check the password.
-            frmLogin objForm = new frmLogin(false, "", "", "", "", "", "", false, false, false);
-            objForm.emergencyLogin = true;///login window has been opened in a state of emergency login
-            objForm.EmergencyLogin_respEmployee_ID = respEmployee_ID;///holding the employee id of supporting login user. this is used
-            //while verifying the password for emergency login
-
-            DialogResult res = objForm.ShowDialog(this);
-            // The form is disposed right after the modal dialog closes. Only its result is read
-            // after this point.
-            objForm.Dispose();
-
-            // Any dialog result other than OK, including Cancel and closing the window, counts as
-            // a failed emergency login.
-            if (res == DialogResult.OK)
-            {
-                bRetVal = true;
-            }
-            else
-            {
-                bRetVal = false;
-            }
-
-            return bRetVal;
-        }
-
-        // waits for: The type or namespace name 'frmEmergencyLoginReason' could not be found
-        private bool OpusGlobal_EmergencyLoginReason(int LID, int PID, int BID, int RID, OPUS.Global.CustomerHandler customerHandler)
-        {
-            bool bRetVal = false;
-            try
-            {
-                frmEmergencyLoginReason objForm = new frmEmergencyLoginReason(customerHandler);
-                objForm.ShowDialog();
-
-
-                // The reason is written to the journal alert only after the user confirms with OK.
-                // Cancelling writes nothing and returns false.
-                if (objForm.DialogResult == DialogResult.OK)
-                {
-                    new OPUS.Original.Service().UpdateJournalAlert((long)LID, (long)PID, (long)BID, (long)RID, objForm.Reason);
-                    bRetVal = true;
-                }
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                bRetVal = false;
-            }
-
-
-            return bRetVal;
-        }
-
         // waits for: 'Permission' does not contain a definition for 'LogInAddressProtectedPatient'
         private bool OpusGlobal_AddressProtectionLogin(int actorID)
         {
@@ -449,58 +390,25 @@ namespace OPUS.Main
             return bRetVal;
         }
 
-        // waits for: The type or namespace name 'UIDental' could not be found
-        private DataSet InsertDentalRecord(object sender, OpusRecordEventArgs e)
-        {
-            try
-            {
-                UIDental ui = new UIDental();
-                return ui.InsertRecord(e.ObjRecord);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                // On failure, null is returned after the error has been shown, so callers must
-                // handle a missing data set.
-                return null;
-            }
-        }
-
-        // waits for: The type or namespace name 'UIDental' could not be found
-        private int InsertDentalRecords(object sender, OpusRecordEventArgs e)
-        {
-            try
-            {
-                UIDental ui = new UIDental();
-                return ui.InsertRecords(e.ObjRecords);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                // On failure, 0 is returned, the same value as when no records were inserted.
-                return 0;
-            }
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch' and no accessible extension method 'OpenSearch' accepting a first argument of type 'frmOPUS' could be found
         private CustomerSearchResult OpusGlobal_OpenSearch(object sender, OpusSearchEventArgs e)
         {
             return this.OpenSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch, e.SearchField, e.SearchTerm, e.SearchType);
         }    
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenNatRegSearch'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenNatRegSearch' and no accessible extension method 'OpenNatRegSearch' accepting a first argument of type 'frmOPUS' could be found
         private NatRegSearchResult OpusGlobal_OpenNatRegSearch(object sender, OpusSearchEventArgs e)
         {
             return this.OpenNatRegSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch);
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenEmployeeArchive'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenEmployeeArchive' and no accessible extension method 'OpenEmployeeArchive' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_OpenEmployeeArchive(object sender, KeyEventArgs e)
         {
             this.OpenEmployeeArchive();
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenArchiveList'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenArchiveList' and no accessible extension method 'OpenArchiveList' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_OpenArchiveList(object sender, EventArgs e)
         {
             this.OpenArchiveList(false, false);
@@ -519,7 +427,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'CreateBooking'
+        // waits for: 'frmOPUS' does not contain a definition for 'CreateBooking' and no accessible extension method 'CreateBooking' accepting a first argument of type 'frmOPUS' could be found
         private object OpusGlobal_CreateBooking(object sender, OpusCreateBookingEventArgs e)
         {
             try
@@ -632,6 +540,7 @@ namespace OPUS.Main
             }
         }
 
+
         // waits for: The name 'SetRecall' does not exist in the current context
         private void OpusGlobal_PatientRecallRefreshed(object sender, System.EventArgs e)
         {
@@ -667,7 +576,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenBookRecall'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenBookRecall' and no accessible extension method 'OpenBookRecall' accepting a first argument of type 'frmOPUS' could be found
         /// <summary>
         /// Opens booking form
         /// </summary>
@@ -685,7 +594,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008List'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008List' and no accessible extension method 'OpenTVR2008List' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_OpenSeTVR2008List(object sender, OpenTVR008ListEventArgs e)
         {
             try
@@ -698,7 +607,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeTVR2008ToothPosition'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeTVR2008ToothPosition' and no accessible extension method 'OpenSeTVR2008ToothPosition' accepting a first argument of type 'frmOPUS' could be found
         private System.Data.DataTable OpusGlobal_OpenSeTVR2008ToothPosition(object sender, OpusSeTVR2008ToothPositionEventArgs e)
         {
             try
@@ -713,7 +622,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeDentalCareContract'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeDentalCareContract' and no accessible extension method 'OpenSeDentalCareContract' accepting a first argument of type 'frmOPUS' could be found
         private OpusDialogResult OpusGlobal_OpenSeDentalCareContract(object sender)
         {
             try
@@ -728,7 +637,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ValidateRequest'
+        // waits for: 'frmOPUS' does not contain a definition for 'ValidateRequest' and no accessible extension method 'ValidateRequest' accepting a first argument of type 'frmOPUS' could be found
         private object OpusGlobal_ValidateRequest(object sender, OpusTVR2008ValidateRequestEventArgs e)
         {
             try
@@ -742,7 +651,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification' and no accessible extension method 'OpenSEPaymentSpecification' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_OpenSEPaymentSpecification(object sender,
             OPUS.General.EventWithIntegerEventArgs e)
         {
@@ -756,7 +665,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification' and no accessible extension method 'OpenSEPaymentSpecification' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_OpenSEPaymentSpecificationByGUID(object sender,
             OPUS.General.EventWithGUIDEventArgs e)
         {
@@ -771,7 +680,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'CheckOpenWindow'
+        // waits for: 'frmOPUS' does not contain a definition for 'CheckOpenWindow' and no accessible extension method 'CheckOpenWindow' accepting a first argument of type 'frmOPUS' could be found
         /// <summary>
         /// Check if window exists and wants to prevent opening of windows 
         /// ex: Conv. in conditions, Encounter in declaration.
@@ -791,7 +700,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008' and no accessible extension method 'OpenTVR2008' accepting a first argument of type 'frmOPUS' could be found
         private DialogResult OpusGlobal_OpenTVR2008(object sender, OpusTVR2008EventArgs e)
         {
             try
@@ -812,6 +721,5 @@ namespace OPUS.Main
         {
             SetCustomerStatus();
         }
-
     }
 }

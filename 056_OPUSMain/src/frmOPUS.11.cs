@@ -465,5 +465,94 @@ namespace OPUS.Main
                 this.HandleError(err);
             }
         }        
+
+        private bool OpusGlobal_EmergencyLogin(int respEmployee_ID)
+        {
+            bool bRetVal = false;
+
+            // The login form is shown in emergency mode, and the supporting employee's id is used
+            // to check the password.
+            frmLogin objForm = new frmLogin(false, "", "", "", "", "", "", false, false, false);
+            objForm.emergencyLogin = true;///login window has been opened in a state of emergency login
+            objForm.EmergencyLogin_respEmployee_ID = respEmployee_ID;///holding the employee id of supporting login user. this is used
+            //while verifying the password for emergency login
+
+            DialogResult res = objForm.ShowDialog(this);
+            // The form is disposed right after the modal dialog closes. Only its result is read
+            // after this point.
+            objForm.Dispose();
+
+            // Any dialog result other than OK, including Cancel and closing the window, counts as
+            // a failed emergency login.
+            if (res == DialogResult.OK)
+            {
+                bRetVal = true;
+            }
+            else
+            {
+                bRetVal = false;
+            }
+
+            return bRetVal;
+        }
+
+        private bool OpusGlobal_EmergencyLoginReason(int LID, int PID, int BID, int RID, OPUS.Global.CustomerHandler customerHandler)
+        {
+            bool bRetVal = false;
+            try
+            {
+                frmEmergencyLoginReason objForm = new frmEmergencyLoginReason(customerHandler);
+                objForm.ShowDialog();
+
+
+                // The reason is written to the journal alert only after the user confirms with OK.
+                // Cancelling writes nothing and returns false.
+                if (objForm.DialogResult == DialogResult.OK)
+                {
+                    new OPUS.Original.Service().UpdateJournalAlert((long)LID, (long)PID, (long)BID, (long)RID, objForm.Reason);
+                    bRetVal = true;
+                }
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                bRetVal = false;
+            }
+
+
+            return bRetVal;
+        }
+
+        private DataSet InsertDentalRecord(object sender, OpusRecordEventArgs e)
+        {
+            try
+            {
+                UIDental ui = new UIDental();
+                return ui.InsertRecord(e.ObjRecord);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                // On failure, null is returned after the error has been shown, so callers must
+                // handle a missing data set.
+                return null;
+            }
+        }
+
+        private int InsertDentalRecords(object sender, OpusRecordEventArgs e)
+        {
+            try
+            {
+                UIDental ui = new UIDental();
+                return ui.InsertRecords(e.ObjRecords);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                // On failure, 0 is returned, the same value as when no records were inserted.
+                return 0;
+            }
+        }
+
     }
 }

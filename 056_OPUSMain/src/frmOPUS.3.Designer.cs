@@ -805,6 +805,7 @@ namespace OPUS.Main
             this.mnuCtakt.Size = new Size(214, 22);
             this.mnuCtakt.Text = "&C-takt";
             this.mnuCtakt.Visible = false;
+            this.mnuCtakt.Click += new System.EventHandler(mnuCtakt_Click);
             //
             // mnuDenTool
             //

@@ -180,7 +180,7 @@ namespace OPUS.Main
             OpenWatchList(eWatchList.QCS);
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenRecordText'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenRecordText' and no accessible extension method 'OpenRecordText' accepting a first argument of type 'frmOPUS' could be found
         private void mnuPredefinedRecordTexts_Click(object sender, System.EventArgs e)
         {
             try
@@ -193,7 +193,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenRecordText'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenRecordText' and no accessible extension method 'OpenRecordText' accepting a first argument of type 'frmOPUS' could be found
         private void OpenPredefinedRecordTextsShowDialog(object sender, System.EventArgs e)
         {
             try
@@ -229,7 +229,7 @@ namespace OPUS.Main
         // waits for: The type or namespace name 'frmShowMessage' could not be found
             new frmShowMessage().Show(e.OpusMessengerObject);
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenPriceList'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenPriceList' and no accessible extension method 'OpenPriceList' accepting a first argument of type 'frmOPUS' could be found
         private void mnuPricelist_Click(object sender, System.EventArgs e)
         {
             try
@@ -242,7 +242,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenTreatmentList'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenTreatmentList' and no accessible extension method 'OpenTreatmentList' accepting a first argument of type 'frmOPUS' could be found
         private void mnuTreatmentList_Click(object sender, System.EventArgs e)
         {
             try
@@ -255,7 +255,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenPatientCategories'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenPatientCategories' and no accessible extension method 'OpenPatientCategories' accepting a first argument of type 'frmOPUS' could be found
         private void mnuPatientCategories_Click(object sender, System.EventArgs e)
         {
             try
@@ -281,7 +281,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenPatientMedicines'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenPatientMedicines' and no accessible extension method 'OpenPatientMedicines' accepting a first argument of type 'frmOPUS' could be found
         private void mnuPatientMedicines_Click(object sender, System.EventArgs e)
         {
             try
@@ -294,7 +294,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenActiveCompany'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenActiveCompany' and no accessible extension method 'OpenActiveCompany' accepting a first argument of type 'frmOPUS' could be found
         private void mnuPaymentTerms_Click(object sender, System.EventArgs e)
         {
             try
@@ -368,7 +368,7 @@ namespace OPUS.Main
             EprescriptionClose();
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenCustomerFormByID'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenCustomerFormByID' and no accessible extension method 'OpenCustomerFormByID' accepting a first argument of type 'frmOPUS' could be found
         /// <summary>
         /// Loads the customer list for number -32000 and opens the record card of the matching row.
         /// The active customer is changed only when the ActorID differs, so re-selecting the
@@ -542,6 +542,7 @@ namespace OPUS.Main
             }
         }
 
+
         // waits for: The name 'OpenSESubscription' does not exist in the current context
         private void mnuSubscription_Click(object sender, EventArgs e)
         {
@@ -582,12 +583,6 @@ namespace OPUS.Main
         private void mnuPatientData2_Click(object sender, EventArgs e)
         {
             OpenToolsExportPatOpus();
-        }
-
-        // waits for: The name 'OpenToolsCtakt' does not exist in the current context
-        private void mnuCtakt_Click(object sender, EventArgs e)
-        {
-            OpenToolsCtakt();
         }
 
         // waits for: The name 'OpenToolsDentool' does not exist in the current context
@@ -662,7 +657,6 @@ namespace OPUS.Main
             OpenWatchList(eWatchList.PlannedTreatment);
         }
 
-
         // waits for: The name 'OpenSFMNotification' does not exist in the current context
         /// <summary>
         /// Returns false only when unresolved tasks exist and the user answers Yes to handling them
@@ -714,6 +708,5 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
-
     }
 }

@@ -647,6 +647,12 @@ namespace OPUS.Main
 
             setting.SaveSettingGroup(parodSettings);
         }
+
+        private void mnuCtakt_Click(object sender, EventArgs e)
+        {
+            OpenToolsCtakt();
+        }
+
     }
 
 }

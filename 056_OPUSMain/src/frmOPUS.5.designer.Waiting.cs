@@ -368,20 +368,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenRecallUpdate' does not exist in the current context
-        private string OpusGlobal_OpenRecallUpdate(object sender, OPUS.Global.OpusRecallEventArgs e)
-        {
-            try
-            {
-                return OpenRecallUpdate(e._patientID, e._bookingDate);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-                return "";
-            }
-        }
-
         // waits for: 'OpusGlobal' does not contain a definition for 'GlobalSetting'
         private void RefreshActiveCustomerData(bool v8CustomerChange = false, bool activeCustomerChanged = false)
         {
@@ -772,5 +758,19 @@ namespace OPUS.Main
             SetCustomerHasInvoice();
         }
 
+
+        // waits for: The name 'OpenRecallUpdate' does not exist in the current context
+        private string OpusGlobal_OpenRecallUpdate(object sender, OPUS.Global.OpusRecallEventArgs e)
+        {
+            try
+            {
+                return OpenRecallUpdate(e._patientID, e._bookingDate);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return "";
+            }
+        }
     }
 }

@@ -159,5 +159,6 @@ namespace OPUS.Main
         }
 
         #endregion
+
     }
 }

@@ -488,7 +488,7 @@ namespace OPUS.Main
             MessageBroker.Instance().PostMessage(this, new OpenALVENIANewEmployeeEventArgs());
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetHELFOLinkSettings' and no accessible extension method 'GetHELFOLinkSettings' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Link settings form
         /// </summary>
@@ -509,7 +509,7 @@ namespace OPUS.Main
 
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetGalbemexLinkAppRec' and no accessible extension method 'GetGalbemexLinkAppRec' accepting a first argument of type 'Service' could be found
         private void hELFOApplikasjonskvitteringerToolStripMenuItem_Click(object sender, EventArgs e)
         {
             try
@@ -527,7 +527,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetTannlegeVaktenForm' and no accessible extension method 'GetTannlegeVaktenForm' accepting a first argument of type 'Service' could be found
         private void OpenTannlegevakten()
         {
             try
@@ -577,7 +577,7 @@ namespace OPUS.Main
 
         }
 
-        // waits for: 'ExternalMessageController' does not contain a definition for 'GetAllUnreadMessages'
+        // waits for: 'ExternalMessageController' does not contain a definition for 'GetAllUnreadMessages' and no accessible extension method 'GetAllUnreadMessages' accepting a first argument of type 'ExternalMessageController' could be found
         public void TimerEventProcessor(Object myObject,
                                         EventArgs myEventArgs)
         {
@@ -607,7 +607,7 @@ namespace OPUS.Main
 
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning13'
         private void mnuSamleregningTrygdekontor13_Click(object sender, EventArgs e)
         {
             try
@@ -620,7 +620,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning14'
         private void mnuSamleregningTrygdekontor14_Click(object sender, EventArgs e)
         {
             try
@@ -633,7 +633,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning15'
         private void mnuSamleregningTrygdekontor15_Click(object sender, EventArgs e)
         {
             try
@@ -646,7 +646,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning16'
         private void mnuSamleregningTrygdekontor16_Click(object sender, EventArgs e)
         {
             try
@@ -659,7 +659,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning17'
         private void mnuSamleregningTrygdekontor17_Click(object sender, EventArgs e)
         {
             try
@@ -672,7 +672,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning18'
         private void mnuSamleregningTrygdekontor18_Click(object sender, EventArgs e)
         {
             try
@@ -685,7 +685,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning19'
         /// <summary>
         /// Samleregninger gjeldende fra 01.01.19
         /// </summary>
@@ -701,7 +701,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning20'
         /// <summary>
         /// Samleregninger gjeldende fra 01.01.20
         /// </summary>
@@ -717,7 +717,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning21'
         /// <summary>
         /// Samleregninger gjeldende fra 01.01.21
         /// </summary>
@@ -733,7 +733,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning22'
         /// <summary>
         /// Samleregninger gjeldende fra 01.01.22
         /// </summary>
@@ -749,7 +749,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema13'
         private void mnuSkjemaTandbhdl13_Click(object sender, EventArgs e)
         {
             try
@@ -762,7 +762,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema14'
         private void mnuSkjemaTandbhdl14_Click(object sender, EventArgs e)
         {
             try
@@ -775,7 +775,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema15'
         private void mnuSkjemaTandbhdl15_Click(object sender, EventArgs e)
         {
             try
@@ -788,7 +788,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema16'
         private void mnuSkjemaTandbhdl16_Click(object sender, EventArgs e)
         {
             try
@@ -801,7 +801,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema17'
         private void mnuSkjemaTandbhdl17_Click(object sender, EventArgs e)
         {
             try
@@ -814,7 +814,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema18'
         private void mnuSkjemaTandbhdl18_Click(object sender, EventArgs e)
         {
             try
@@ -827,7 +827,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema19'
         private void mnuSkjemaTandbhdl19_Click(object sender, EventArgs e)
         {
             try
@@ -840,7 +840,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema20'
         private void mnuSkjemaTandbhdl20_Click(object sender, EventArgs e)
         {
             try
@@ -852,6 +852,7 @@ namespace OPUS.Main
                 UI.General.UserMessage.ShowError(this, ex.ToString());
             }
         }
+
 
         // waits for: The name 'OpenExternalService' does not exist in the current context
         /// <summary>
@@ -926,6 +927,5 @@ namespace OPUS.Main
         {
             OpenSFMNotification();
         }
-
     }
 }

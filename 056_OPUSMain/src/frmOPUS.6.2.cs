@@ -226,5 +226,6 @@ namespace OPUS.Main
 
 
         #endregion
+
     }
 }

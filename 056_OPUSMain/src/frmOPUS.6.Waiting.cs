@@ -38,7 +38,7 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: The type or namespace name 'EPrescriptionNorwayFMHelper' does not exist in the namespace 'OPUS.UI.Main.Helper'
+        // waits for: The type or namespace name 'ReadLastVibCaveUpdatePoller' could not be found
         /// <summary>
         /// Starts or refreshes FM polling for the active patient. When _openForskrivningsModul is
         /// set, it also opens FM on that patient and reports errors to the user.
@@ -331,7 +331,7 @@ namespace OPUS.Main
                                                                    auditEventName, AuditSeverity.Info, comment));
         }
 
-        // waits for: The type or namespace name 'EPrescriptionNorwayFMHelper' does not exist in the namespace 'OPUS.UI.Main.Helper'
+        // waits for: The type or namespace name 'ProxyForskrivningsModulAdapter' could not be found
         private void mnuEreceptNorwayPresInUse_Click(object sender, EventArgs e)
         {
             this._openForskrivningsModul = true;
@@ -516,7 +516,7 @@ namespace OPUS.Main
                 mnuE_prescription.Visible = true;
             } 
 
-        // waits for: The type or namespace name 'EPrescriptionNorwayFMHelper' does not exist in the namespace 'OPUS.UI.Main.Helper'
+        // waits for: 'EprescriptionErrorCode' does not contain a definition for 'Success'
         /// <summary>
         /// Opens the FM inbox. It follows the same role and validation steps as the patient start,
         /// but needs no patient and starts no polling.
@@ -711,11 +711,11 @@ namespace OPUS.Main
             _autoReadTimer.Start();
         }
 
+
         // waits for: The name 'EreceptNorwayStartInbox' does not exist in the current context
         private void mnuEreceptNorwayStartInbox_Click(object sender, EventArgs e)
         {
             EreceptNorwayStartInbox();
         }
-
     }
 }

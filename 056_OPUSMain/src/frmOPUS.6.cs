@@ -347,5 +347,6 @@ namespace OPUS.Main
 
         #region Timer event for AutoReading
         #endregion
+
     }
 }

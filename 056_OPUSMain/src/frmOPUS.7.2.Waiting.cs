@@ -32,7 +32,7 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema21'
         private void mnuSkjemaTandbhdl21_Click(object sender, EventArgs e)
         {
             try
@@ -45,7 +45,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' is inaccessible due to its protection level
+        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema22'
         private void mnuSkjemaTandbhdl22_Click(object sender, EventArgs e)
         {
             try
@@ -82,7 +82,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetReportTextsForm' and no accessible extension method 'GetReportTextsForm' accepting a first argument of type 'Service' could be found
         private void mnuPrintoutTextsPerBusiness_Click(object sender, EventArgs e)
         {
             try
@@ -302,7 +302,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'EArchiveFunctions' does not exist in the namespace 'OPUS.UI.Dental'
+        // waits for: The name 'frmSynchronousStatusInfo' does not exist in the current context
         /// <summary>
         /// Disables the form and shows a status window, so it must run on the UI thread.
         /// </summary>
@@ -373,7 +373,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'UIDental' could not be found
+        // waits for: The name 'EPrescriptionFi' does not exist in the current context
         /// <summary>
         /// The journal row is always inserted first, because its Id is needed for the link. If this
         /// prescription version is already stored, the new row is deleted again. A repeated report
@@ -420,7 +420,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'EPrescriptionNorwayFMHelper' could not be found
+        // waits for: 'EprescriptionErrorCode' does not contain a definition for 'Ok'
         /// <summary>
         /// Runs only with the FM API present and a user id above 0. Both the "User" and the
         /// "ExternalUser" table must hold a row. A missing row throws, and the error goes to
@@ -483,6 +483,7 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
 
         // waits for: The name 'OpenPredefinedPreblock' does not exist in the current context
         private void mnuPreblockModelList_Click(object sender, EventArgs e)
@@ -586,6 +587,5 @@ namespace OPUS.Main
                 EprescriptionNorwayStartPolling();
             }
         }
-
     }
 }

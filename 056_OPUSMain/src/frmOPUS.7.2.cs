@@ -337,5 +337,6 @@ namespace OPUS.Main
             return true;
         }
         #endregion
+
     }
 }

@@ -1,4 +1,4 @@
-// Waits for 007's OPUS.Original.Service (Service.vb is left out of 007): the classic screens' service object and the members that use it.
+// The classic screens' service object (007's OPUS.Original.Service).
 using System;
 using System.ComponentModel;
 using System.Runtime.InteropServices;
@@ -15,5 +15,16 @@ namespace OPUS.Main
 	public sealed partial class frmOPUS : OPUS.UI.General.frmBase
     {
 		private Service												_classicServiceObject;
+
+		// Written from its callers (the menu handlers that open the classic screens): made on first use.
+		private Service ClassicServiceObject
+		{
+			get
+			{
+				if (_classicServiceObject == null)
+					_classicServiceObject = new Service();
+				return _classicServiceObject;
+			}
+		}
     }
 }

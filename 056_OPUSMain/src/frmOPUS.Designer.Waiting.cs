@@ -318,8 +318,6 @@ namespace OPUS.Main
             this.mnuPatient.Click += new System.EventHandler(mnuPatient_Click);
             // line 894
             this.mnuDigitalImaging.Click += new System.EventHandler(mnuDigitalImaging_Click);
-            // line 902
-            this.mnuCtakt.Click += new System.EventHandler(mnuCtakt_Click);
             // line 910
             this.mnuDenTool.Click += new System.EventHandler(mnuDenTool_Click);
             // line 918

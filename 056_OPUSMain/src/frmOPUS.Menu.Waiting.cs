@@ -23,7 +23,7 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetCfgAccLinkForm' and no accessible extension method 'GetCfgAccLinkForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuSetupWorkstationAccounLink</c> control.
         /// </summary>
@@ -47,7 +47,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetCfgTrRefForm' and no accessible extension method 'GetCfgTrRefForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuSetupAllClaimRates</c> control.
         /// </summary>
@@ -68,7 +68,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetCfgSkoleKretsForm' and no accessible extension method 'GetCfgSkoleKretsForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuSetupAllSchools</c> control.
         /// </summary>
@@ -89,7 +89,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'OpenAuditAdminDB' and no accessible extension method 'OpenAuditAdminDB' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuSetupAllAuditing</c>
         /// toolstrip control.
@@ -110,7 +110,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmLoginSqlDirect' is a variable but is used like a type
+        // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
         /// <summary>
         /// Handles the Click-event for the <c>mnuBackupDatabase</c>
         /// control.
@@ -146,7 +146,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmLoginSqlDirect' is a variable but is used like a type
+        // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
         /// <summary>
         /// Handles the Click-event for the <c>mnuRestoreDatabase</c>
         /// control.
@@ -180,41 +180,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmLoginSqlDirect' is a variable but is used like a type
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuCreateDatabase</c>
-        /// control.
-        /// </summary>
-        private void CreateDatabase()
-        {
-            try
-            {
-                // clean up
-                this.Refresh();
-
-                // Create works on the connection chosen in the login dialog. Cancelling the login
-                // opens nothing.
-                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
-                DialogResult result = frmLoginSqlDirect.ShowDialog();
-                //cleanup again
-                this.Refresh();
-                if (result == DialogResult.OK)
-                {
-                    //open the database manager form
-                    OPUS.UI.DBManager.frmDatabaseManager create = new OPUS.UI.DBManager.frmDatabaseManager(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString }, (OpusApplication)this._objGlobal.App);
-
-                    this.OpenForm(create, false, false, true);
-                    //cleanup again
-                    this.Refresh();
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'frmLoginSqlDirect' is a variable but is used like a type
+        // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
         /// <summary>
         /// Handles the Click-event for the <c>mnuDeleteDatabase</c>
         /// control.
@@ -248,7 +214,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmLoginSqlDirect' is a variable but is used like a type
+        // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
         /// <summary>
         /// Handles the Click-event for the <c>mnuDetachAttachDatabase</c>
         /// control.
@@ -282,7 +248,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetCfgTimepriser' and no accessible extension method 'GetCfgTimepriser' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuSetupAllHourlyRates</c>
         /// control.
@@ -304,24 +270,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuToolsCtakt</c> control.
-        /// </summary>
-        private void OpenToolsCtakt()
-        {
-            try
-            {
-                this.Refresh();
-                ClassicServiceObject.OpenCtaktLink();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'OpenDentool' and no accessible extension method 'OpenDentool' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuToolsDentool</c> control.
         /// </summary>
@@ -394,7 +343,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetRptTHDForm' and no accessible extension method 'GetRptTHDForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuReportsOralHealth</c> control.
         /// </summary>
@@ -415,7 +364,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetPatientSurveyForm' and no accessible extension method 'GetPatientSurveyForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuReportsInvoicesReceiptsSurvey</c> control.
         /// </summary>
@@ -436,7 +385,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'OpenQueryAdminDB' and no accessible extension method 'OpenQueryAdminDB' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuReportsAuditing</c> control.
         /// </summary>
@@ -463,7 +412,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetAvtrykkForm' and no accessible extension method 'GetAvtrykkForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuPatientsImpressions</c>
         /// control.
@@ -485,7 +434,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetPrescriptionForm' and no accessible extension method 'GetPrescriptionForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuPatientPrescription</c> control.
         /// </summary>
@@ -506,7 +455,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch' and no accessible extension method 'OpenSearch' accepting a first argument of type 'frmOPUS' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuPatientsRecall</c> control.
         /// </summary>
@@ -563,7 +512,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch'
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch' and no accessible extension method 'OpenSearch' accepting a first argument of type 'frmOPUS' could be found
         /// <summary>
         /// Opens the recall dialog modally for patientID, with the flag set to true and bookingDate
         /// passed in. It returns the chosen recall GUID. Every other path returns an empty string:
@@ -616,7 +565,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetTreatmentGroupsForm' and no accessible extension method 'GetTreatmentGroupsForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuPatientsTreatmentGroups</c>
         /// control.
@@ -639,7 +588,7 @@ namespace OPUS.Main
 
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetSESubscriptionForm' and no accessible extension method 'GetSESubscriptionForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuDentalCareSubs</c> control.
         /// </summary>
@@ -660,7 +609,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetChildDentalCareForm' and no accessible extension method 'GetChildDentalCareForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuChildDentalCare</c> control.
         /// </summary>
@@ -712,7 +661,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler'
+        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
         private void OpenWatchList(eWatchList listType)
         {
             try
@@ -728,7 +677,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler'
+        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
         private void OpenAppointments()
         {
             try
@@ -746,7 +695,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler'
+        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
         private void OpenPrintRecallCards()
         {
             try
@@ -765,7 +714,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler'
+        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
         private void OpenGetBatchBookings()
         {
             try
@@ -781,7 +730,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler'
+        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
         private void OpenWaitingList(bool showDialog)
         {
             try
@@ -810,7 +759,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'OpenPeriodontal' and no accessible extension method 'OpenPeriodontal' accepting a first argument of type 'Service' could be found
         private void OpenPeriodontal(bool deleted)
         {
             try
@@ -841,9 +790,6 @@ namespace OPUS.Main
                 return null;
             }
         }
-
-        // waits for: The type or namespace name 'UIDental' could not be found
-                new UIDental().OpenLastCheckUps(this);
 
         // waits for: The type or namespace name 'frmMunicipalityTypeSupport' could not be found
         private void OpenMunicipalityTypeSupport()
@@ -956,7 +902,7 @@ namespace OPUS.Main
         // waits for: The type or namespace name 'UISeTVR2008' could not be found
                 new UISeTVR2008().OpenSeTVR2008Conditions(e.ParentForm, e.ConditionText);
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenSeTVR2008ToothPosition' and no accessible extension method 'OpenSeTVR2008ToothPosition' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Tooth Position.
         /// </summary>
@@ -978,7 +924,7 @@ namespace OPUS.Main
         // waits for: The type or namespace name 'UISeTVR2008' could not be found
                 new UISeTVR2008().CheckNecessaryFKParameters();
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 'UISeTVR2008' does not contain a definition for 'ValidateRequest' and no accessible extension method 'ValidateRequest' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Validate a TVR.
         /// </summary>
@@ -997,7 +943,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenTVR2008' and no accessible extension method 'OpenTVR2008' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Load a TVR.
         /// </summary>
@@ -1026,7 +972,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenSeDentalCareContract' and no accessible extension method 'OpenSeDentalCareContract' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Contract Payment.
         /// </summary>
@@ -1193,7 +1139,7 @@ namespace OPUS.Main
 
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetPrintoutLabelsForm' and no accessible extension method 'GetPrintoutLabelsForm' accepting a first argument of type 'Service' could be found
         private void OpenPrintoutLabels()
         {
             try
@@ -1215,7 +1161,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClassicServiceObject' does not exist in the current context
+        // waits for: 'Service' does not contain a definition for 'GetReportTextsForm' and no accessible extension method 'GetReportTextsForm' accepting a first argument of type 'Service' could be found
         private void OpenReportTexts()
         {
             try
@@ -1233,16 +1179,8 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'CreateDatabase'
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuCreateDatabase</c> control.
-        /// </summary>
-        private void mnuCreateDatabase_Click(object sender, EventArgs e)
-        {
-            this.CreateDatabase();
-        }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase'
+        // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase' and no accessible extension method 'DeleteDatabase' accepting a first argument of type 'frmOPUS' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuDeleteDatabase</c> control.
         /// </summary>
@@ -1251,7 +1189,7 @@ namespace OPUS.Main
             this.DeleteDatabase();
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'DetachAttachDatabase'
+        // waits for: 'frmOPUS' does not contain a definition for 'DetachAttachDatabase' and no accessible extension method 'DetachAttachDatabase' accepting a first argument of type 'frmOPUS' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuDetachAttachDatabase</c> control.
         /// </summary>
@@ -1260,12 +1198,10 @@ namespace OPUS.Main
             this.DetachAttachDatabase();
         }
 
-        // waits for: OpenMunicipalityTypeSupport above (frmMunicipalityTypeSupport stands nowhere); joined from the renamed copy
-        // RALLAVIK/Main/frmRALLAVIK.cs, the only member that copy adds to frmOPUS (no designer piece creates mnuMunicipalityTypeSupport yet)
+        // waits for: The name 'OpenMunicipalityTypeSupport' does not exist in the current context
         private void mnuMunicipalityTypeSupport_Click(object sender, EventArgs e)
         {
             OpenMunicipalityTypeSupport();
         }
-
     }
 }

@@ -121,6 +121,7 @@ namespace OPUS.Main
             {
                 this.Refresh();
 
+                new UIDental().OpenLastCheckUps(this);
             }
             catch (Exception ex)
             {
@@ -250,6 +251,65 @@ namespace OPUS.Main
 
  
 
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuCreateDatabase</c>
+        /// control.
+        /// </summary>
+        private void CreateDatabase()
+        {
+            try
+            {
+                // clean up
+                this.Refresh();
+
+                // Create works on the connection chosen in the login dialog. Cancelling the login
+                // opens nothing.
+                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
+                DialogResult result = frmLoginSqlDirect.ShowDialog();
+                //cleanup again
+                this.Refresh();
+                if (result == DialogResult.OK)
+                {
+                    //open the database manager form
+                    OPUS.UI.DBManager.frmDatabaseManager create = new OPUS.UI.DBManager.frmDatabaseManager(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString }, (OpusApplication)this._objGlobal.App);
+
+                    this.OpenForm(create, false, false, true);
+                    //cleanup again
+                    this.Refresh();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuToolsCtakt</c> control.
+        /// </summary>
+        private void OpenToolsCtakt()
+        {
+            try
+            {
+                this.Refresh();
+                ClassicServiceObject.OpenCtaktLink();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuCreateDatabase</c> control.
+        /// </summary>
+        private void mnuCreateDatabase_Click(object sender, EventArgs e)
+        {
+            this.CreateDatabase();
+        }
+
+        // RALLAVIK/Main/frmRALLAVIK.cs, the only member that copy adds to frmOPUS (no designer piece creates mnuMunicipalityTypeSupport yet)
     }
     #endregion frmOPUS
 }

@@ -225,7 +225,7 @@ namespace OPUS.Main
         // waits for: The type or namespace name 'frmCfgAccLink' could not be found
                     new frmCfgAccLink().CreateAccountsAccordingToStandard(businessLicenseId);
 
-        // waits for: 'EconomyController' does not contain a definition for 'AddHonRedGrpGAccount'
+        // waits for: 'EconomyController' does not contain a definition for 'AddHonRedGrpGAccount' and no accessible extension method 'AddHonRedGrpGAccount' accepting a first argument of type 'EconomyController' could be found
         private void UpdateAccountsNorwayAddHonRedGrpG()
         {
             foreach (DSControlFiller.BusinessRow businessRow in _objGlobal.DSControlFiller.Business)
@@ -377,7 +377,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'ElderixBridge' could not be found
+        // waits for: The name 'OpenAbout' does not exist in the current context
         /// <summary>
         /// Runs the Elderix function.
         /// </summary>
@@ -1041,8 +1041,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'OptinHelper' could not be found
-            new OptinHelper().SetInvoiceButton(((OPUS.Data.Main.Actor)_objGlobal.ActiveBusiness).ActorID, ((OPUS.Data.Main.Actor)_objGlobal.ActiveCustomer).ActorType, _cmdInvoice, Properties.Resources.OPUS_cmdInvoice_Text);
 
         // waits for: The name 'OpenSortPricelists' does not exist in the current context
         private void MenuListOfPriceLists_Click(object sender, EventArgs e)
@@ -1106,6 +1104,5 @@ namespace OPUS.Main
 
             ElderixSelectBusinessEmployee(businessId, employeeId);
         }
-
     }
 }

@@ -285,6 +285,8 @@ namespace OPUS.Main
         {
             // This needs both an active business and an active customer, each cast to Actor for
             // its ActorID and ActorType.
+            new OptinHelper().SetInvoiceButton(((OPUS.Data.Main.Actor)_objGlobal.ActiveBusiness).ActorID, ((OPUS.Data.Main.Actor)_objGlobal.ActiveCustomer).ActorType, _cmdInvoice, Properties.Resources.OPUS_cmdInvoice_Text);
         }
+
     }
 }

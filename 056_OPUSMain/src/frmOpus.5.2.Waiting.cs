@@ -454,7 +454,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'modPrintOuts' does not exist in the current context
+        // waits for: 'modPrintOuts' does not contain a definition for 'PrintPatientInfo'
         /// <summary>
         /// Prints each section in turn. An exception in any step stops the remaining printouts and
         /// is reported once. The perio printout receives patientID -1 rather than actorID.
@@ -612,42 +612,6 @@ namespace OPUS.Main
             OpenInitialBalance(BalanceLoadType.ForTVR2008);
         }
 
-        // waits for: The name 'OpenSMSMultipleAppointments' does not exist in the current context
-        private void mnuSMSMultipleAppointments_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenSMSMultipleAppointments();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The name 'OpenAppointments' does not exist in the current context
-        /// <summary>
-        /// Logged as a feature start before opening, so the timing includes the opening of the
-        /// appointment book.
-        /// </summary>
-        private void _cmdAppointments_Click(Object eventSender, EventArgs eventArgs)
-        {
-            PerformanceLogger.Instance.FeatureStarted("Appointments_FromButton", "_cmdAppointments_Click");
-            OpenAppointments();
-        }
-
-        // waits for: The name 'OpenAppointments' does not exist in the current context
-        private void mnuAppointments_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAppointments();
-        }
-
-        // waits for: The name 'OpenSetupWorkstationAccountingLink' does not exist in the current context
-        private void mnuAccountingSoftw_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSetupWorkstationAccountingLink();
-        }
-
         // waits for: The type or namespace name 'OpusFormTag' could not be found
         /// <summary>
         /// Undoes the fill-style maximize done by maximizeToolStripMenuItem_Click: restores border,
@@ -685,6 +649,43 @@ namespace OPUS.Main
                 frm.BringToFront();
                 frm.Select();
             }
+        }
+
+
+        // waits for: The name 'OpenSMSMultipleAppointments' does not exist in the current context
+        private void mnuSMSMultipleAppointments_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenSMSMultipleAppointments();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // waits for: The name 'OpenAppointments' does not exist in the current context
+        /// <summary>
+        /// Logged as a feature start before opening, so the timing includes the opening of the
+        /// appointment book.
+        /// </summary>
+        private void _cmdAppointments_Click(Object eventSender, EventArgs eventArgs)
+        {
+            PerformanceLogger.Instance.FeatureStarted("Appointments_FromButton", "_cmdAppointments_Click");
+            OpenAppointments();
+        }
+
+        // waits for: The name 'OpenAppointments' does not exist in the current context
+        private void mnuAppointments_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAppointments();
+        }
+
+        // waits for: The name 'OpenSetupWorkstationAccountingLink' does not exist in the current context
+        private void mnuAccountingSoftw_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupWorkstationAccountingLink();
         }
 
         // waits for: The name 'OpenPrintRecallCards' does not exist in the current context
@@ -801,6 +802,5 @@ namespace OPUS.Main
         {
             PrintPersonalDataActPrintOut();
         }
-
     }
 }

@@ -524,5 +524,6 @@ namespace OPUS.Main
         {
             OpenArrivalRegister(sender, e, 1);
         }
+
     }
 }
