@@ -1131,7 +1131,6 @@ namespace OPUS.Main
             this.mnuBusinessPassword.Name = "mnuBusinessPassword";
             this.mnuBusinessPassword.Size = new Size(239, 22);
             this.mnuBusinessPassword.Text = "Change business password";
-            this.mnuBusinessPassword.Click += new System.EventHandler(mnuBusinessPassword_Click);
             //
             // mnuMaterials
             //

@@ -86,19 +86,35 @@ namespace OPUS.Main
         }
 
         // waits for: The type or namespace name 'UIMain' could not be found
+        private void mnuBusinessPassword_Click(object sender, EventArgs e)
+        {
             new UIMain().ChangePassword(OpusPWType.Business);
+        }
 
         // waits for: The type or namespace name 'UIMain' could not be found
+        private void mnuGlbBusinessPassword1_Click(object sender, EventArgs e)
+        {
+            // -1 and "-1" are passed where no particular record is being checked.
             new UIMain().CheckPassword(OpusPWType.Business, -1, "-1", -1, "-1");
+        }
 
         // waits for: The type or namespace name 'UIMain' could not be found
+        private void mnuGlbBusinessPassword3_Click(object sender, EventArgs e)
+        {
             new UIMain().CheckPassword(OpusPWType.Business3, -1, "-1", -1, "-1");
+        }
 
         // waits for: The type or namespace name 'UIMain' could not be found
+        private void mnuGlbBusinessPassword4_Click(object sender, EventArgs e)
+        {
             new UIMain().CheckPassword(OpusPWType.Business4, -1, "-1", -1, "-1");
+        }
 
         // waits for: The type or namespace name 'UIMain' could not be found
+        private void mnuEmployeePassword_Click(object sender, EventArgs e)
+        {
             new UIMain().ChangePassword(OpusPWType.Employee);
+        }
 
         // waits for: The name 'OpenPatientNotepad' does not exist in the current context
         private void mnuNotes_Click(object sender, EventArgs e)
@@ -227,7 +243,10 @@ namespace OPUS.Main
         }
 
         // waits for: The type or namespace name 'frmShowMessage' could not be found
+        private void OpusMessenger_ReceivedMessage(object sender, MessageArgs e)
+        {
             new frmShowMessage().Show(e.OpusMessengerObject);
+        }
 
         // waits for: 'frmOPUS' does not contain a definition for 'OpenPriceList' and no accessible extension method 'OpenPriceList' accepting a first argument of type 'frmOPUS' could be found
         private void mnuPricelist_Click(object sender, System.EventArgs e)

@@ -126,29 +126,8 @@ namespace OPUS.Main
         #endregion
         #region mnuBusinessPassword_Click
 
-        private void mnuBusinessPassword_Click(object sender, EventArgs e)
-        {
-        }
-
         #endregion
         #region Passwords
-
-        private void mnuGlbBusinessPassword1_Click(object sender, EventArgs e)
-        {
-            // -1 and "-1" are passed where no particular record is being checked.
-        }
-
-        private void mnuGlbBusinessPassword3_Click(object sender, EventArgs e)
-        {
-        }
-
-        private void mnuGlbBusinessPassword4_Click(object sender, EventArgs e)
-        {
-        }
-
-        private void mnuEmployeePassword_Click(object sender, EventArgs e)
-        {
-        }
 
         #endregion
         #region Other, Free text record
@@ -233,9 +212,6 @@ namespace OPUS.Main
 
 
         #region OpusMessenger_ReceivedMessage
-        private void OpusMessenger_ReceivedMessage(object sender, MessageArgs e)
-        {
-        }
         #endregion
         #endregion
         #endregion

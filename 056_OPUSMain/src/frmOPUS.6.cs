@@ -173,47 +173,6 @@ namespace OPUS.Main
             toolTip.SetToolTip(_cmdFMNotifications, string.Format(Resources.OPUS_cmdFMNotifications_ToolTip, prescriptionMessages, totalMessages - prescriptionMessages));
         }
 
-        /// <summary>
-        /// Norway changes the FM menus only for FM users; for other users their visibility is left
-        /// as it was. Iceland hides all e-prescription menus. Italy shows start and stop patient
-        /// without checking the user. Denmark only shows the parent menu. Other countries are left
-        /// unchanged.
-        /// </summary>
-        private void SetEprecsriptionMenus()
-        {
-            OpusCountry opusCountry = OpusGlobal.Instance().App.Country;
-
-            if (opusCountry == OpusCountry.Norway)
-            {
-                mnuCreateEprescription.Visible = false;
-                mnuViewEPrescriptionHistory.Visible = false;
-                if (_objGlobal.ActiveUser.IsFMUser)
-                {
-                    mnuEreceptNorwayStartPatient.Visible = true;
-                    mnuEreceptNorwayStopPatient.Visible = true;
-                    mnuEreceptNorwayPresInUse.Visible = false;
-                    mnuEreceptNorwayStartInbox.Visible = false;
-                    mnuE_prescription.Visible = true;
-                    _cmdFMNotifications.Visible = true;
-                }
-
-            }
-            else if (opusCountry == OpusCountry.Iceland)
-            {
-                mnuCreateEprescription.Visible = false;
-                mnuViewEPrescriptionHistory.Visible = false;
-                mnuEreceptNorwayStartPatient.Visible = false;
-                mnuEreceptNorwayStopPatient.Visible = false;
-                mnuEreceptNorwayPresInUse.Visible = false;
-                mnuEreceptNorwayStartInbox.Visible = false;
-                mnuE_prescription.Visible = false;
-            }
-            else if (opusCountry == OpusCountry.Denmark)
-            {
-                mnuE_prescription.Visible = true;
-            }
-        }
-
 
         #endregion
         #region pasienter

@@ -1,6 +1,6 @@
 // Designer statements that wire menu/button handlers which are not in the build yet (the handler is in a left-out
 // *.Waiting.cs piece, or was never written because the screen it opens is in a part that is not in the build).
-// Moved unchanged out of InitializeComponent/InitializeComponentPart2/Part4; each goes back to its place as its
+// Moved unchanged out of InitializeComponent/InitializeComponentPart2/Part4 (and frmOPUS.Written.cs); each goes back to its place as its
 // handler joins. Grouped by the designer file and its line.
 namespace OPUS.Main
 {
@@ -418,6 +418,8 @@ namespace OPUS.Main
             this.mnuSfmSync.Click += new System.EventHandler(this.mnuSfmSync_Click);
             // line 1389
             this.mnuSfmResetPin.Click += new System.EventHandler(this.mnuSfmResetPin_Click);
+            // line 1134
+            this.mnuBusinessPassword.Click += new System.EventHandler(mnuBusinessPassword_Click);
         }
 
         // frmOPUS.4.Designer.cs
@@ -455,6 +457,19 @@ namespace OPUS.Main
             this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             // line 593
             this.KeyUp += new System.Windows.Forms.KeyEventHandler(this.frmOPUS_KeyUp);
+        }
+
+        // frmOPUS.Written.cs
+        private void WaitingHandlers_frmOPUS_Written_cs()
+        {
+            // line 125
+            this.mnuEmployeePassword.Click += new EventHandler(this.mnuEmployeePassword_Click);
+            // line 158 (after the lines above were moved)
+            this.mnuGlbBusinessPassword1.Click += new EventHandler(this.mnuGlbBusinessPassword1_Click);
+            // line 159 (after the lines above were moved)
+            this.mnuGlbBusinessPassword3.Click += new EventHandler(this.mnuGlbBusinessPassword3_Click);
+            // line 160 (after the lines above were moved)
+            this.mnuGlbBusinessPassword4.Click += new EventHandler(this.mnuGlbBusinessPassword4_Click);
         }
 
     }

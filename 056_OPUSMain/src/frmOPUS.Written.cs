@@ -122,7 +122,6 @@ namespace OPUS.Main
             SetUp(this.mnuArchiveSetup, "mnuArchiveSetup", "Archive");
             SetUp(this.mnuStatus2, "mnuStatus2", "Status");
             SetUp(this.mnuEmployeePassword, "mnuEmployeePassword", "Password");
-            this.mnuEmployeePassword.Click += new EventHandler(this.mnuEmployeePassword_Click);
             SetUp(this.mnuAccountingSoftware1, "mnuAccountingSoftware1", "Accounting software");
             SetUp(this.mnuEmailSettings, "mnuEmailSettings", "E-mail settings");
             SetUp(this.mnuExternalServicesThisProvider, "mnuExternalServicesThisProvider", "External services");
@@ -156,11 +155,8 @@ namespace OPUS.Main
             this.mnuGlbBusinessPassword1, this.mnuGlbBusinessPassword3, this.mnuGlbBusinessPassword4 });
             SetUp(this.menuPassword, "menuPassword", "Password");
             SetUp(this.mnuGlbBusinessPassword1, "mnuGlbBusinessPassword1", "Password 1");
-            this.mnuGlbBusinessPassword1.Click += new EventHandler(this.mnuGlbBusinessPassword1_Click);
             SetUp(this.mnuGlbBusinessPassword3, "mnuGlbBusinessPassword3", "Password 3");
-            this.mnuGlbBusinessPassword3.Click += new EventHandler(this.mnuGlbBusinessPassword3_Click);
             SetUp(this.mnuGlbBusinessPassword4, "mnuGlbBusinessPassword4", "Password 4");
-            this.mnuGlbBusinessPassword4.Click += new EventHandler(this.mnuGlbBusinessPassword4_Click);
             this.menuOptActiveEnterprise.DropDownItems.AddRange(new ToolStripItem[] {
             this.mnuActiveCompanyInfo, this.mnuOptionsThisCompany, this.mnuTreatmentGroups, this.mnuActiveEnterpriseTreatmentGroups,
             this.mnuDentalRecordTexts, this.mnuAppmtsRecallSetup2, this.mnuExternalServicesBusiness, this.mnuBusinessDimensions, this.menuPassword });

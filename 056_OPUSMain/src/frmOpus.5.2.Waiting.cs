@@ -604,7 +604,17 @@ namespace OPUS.Main
         }
 
         // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            try
+            {
                 new UISeTVR2008().TandenCheckPatient();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
 
         // waits for: The name 'BalanceLoadType' does not exist in the current context
         private void mnuInitialComp2008_Click(object sender, EventArgs e)

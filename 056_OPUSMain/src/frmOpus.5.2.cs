@@ -479,17 +479,6 @@ namespace OPUS.Main
 
 
 
-        private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            try
-            {
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
 
 
 
