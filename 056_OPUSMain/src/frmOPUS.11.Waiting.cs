@@ -721,5 +721,70 @@ namespace OPUS.Main
         {
             SetCustomerStatus();
         }
+
+        // waits for: the name 'OpenFKPatient' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        private void OpusGlobal_OpenSEFKPatient(object sender, OPUS.Global.OpusFormEventArgs e)
+        {
+            try
+            {
+                this.OpenFKPatient(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }        
+
+        // waits for: the name 'CheckNecessaryFKParameters' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        private void OpusGlobal_CheckNecessaryFKParameters(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.CheckNecessaryFKParameters(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
+
+        // waits for: the name 'OpenSeTVR2008Conditions' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        private void OpusGlobal_OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
+        {
+            try
+            {
+                this.OpenSeTVR2008Conditions(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }        
+        }
+
+        // waits for: the name 'OpenCertificateList' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        private void OpusGlobal_OpenCertificateList(object sender, EventArgs e)
+        {
+            try
+            {
+                this.OpenCertificateList(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }        
+        }
+
+        // waits for: the name 'OpenCertificate' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        private void OpusGlobal_OpenCertificate(object sender, EventArgs e)
+        {
+            try
+            {
+                this.OpenCertificate(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
     }
 }

@@ -390,56 +390,12 @@ namespace OPUS.Main
 
 
 
-        private void OpusGlobal_OpenCertificate(object sender, EventArgs e)
-        {
-            try
-            {
-                this.OpenCertificate(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
-        private void OpusGlobal_OpenCertificateList(object sender, EventArgs e)
-        {
-            try
-            {
-                this.OpenCertificateList(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }        
-        }
-
-        private void OpusGlobal_OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
-        {
-            try
-            {
-                this.OpenSeTVR2008Conditions(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }        
-        }
 
 
 
 
-        private void OpusGlobal_CheckNecessaryFKParameters(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.CheckNecessaryFKParameters(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
+
+
 
 
 
@@ -454,17 +410,6 @@ namespace OPUS.Main
             //Please dont remove. The event for this method is already attached in code.
         }
 
-        private void OpusGlobal_OpenSEFKPatient(object sender, OPUS.Global.OpusFormEventArgs e)
-        {
-            try
-            {
-                this.OpenFKPatient(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }        
 
         private bool OpusGlobal_EmergencyLogin(int respEmployee_ID)
         {

@@ -727,5 +727,23 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
+
+        // waits for: the name 'OpenFKPatient' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        private void cmdFKPatientInfo_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                // Only a patient actor can be opened here. Other active actor types are ignored
+                // without a message.
+                if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
+                {
+                    this.OpenFKPatient(this, new OpusFormEventArgs(true, _objGlobal.ActiveCustomer.ActorID));
+                }
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 }

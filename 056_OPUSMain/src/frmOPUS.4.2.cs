@@ -145,22 +145,6 @@ namespace OPUS.Main
         #endregion
         #region PatientFK
         #region cmdFKPatientInfo_Click
-        private void cmdFKPatientInfo_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                // Only a patient actor can be opened here. Other active actor types are ignored
-                // without a message.
-                if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
-                {
-                    this.OpenFKPatient(this, new OpusFormEventArgs(true, _objGlobal.ActiveCustomer.ActorID));
-                }
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
         #endregion
         #endregion
 

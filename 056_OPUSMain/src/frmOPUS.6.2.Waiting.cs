@@ -927,5 +927,11 @@ namespace OPUS.Main
         {
             OpenSFMNotification();
         }
+
+        // waits for: the name 'OpenPreDefDentalContract' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        private void mnuPreDefDentalContract_Click(object sender, EventArgs e)
+        {
+            OpenPreDefDentalContract(sender, e);
+        }
     }
 }

@@ -42,10 +42,6 @@ namespace OPUS.Main
 
 
         // 28-04-05: open dental contract
-        private void mnuPreDefDentalContract_Click(object sender, EventArgs e)
-        {
-            OpenPreDefDentalContract(sender, e);
-        }
 
         // Open treatment period from other software
 

@@ -470,6 +470,18 @@ namespace OPUS.Main
             this.mnuGlbBusinessPassword3.Click += new EventHandler(this.mnuGlbBusinessPassword3_Click);
             // line 160 (after the lines above were moved)
             this.mnuGlbBusinessPassword4.Click += new EventHandler(this.mnuGlbBusinessPassword4_Click);
+            // line 51 (after the lines above were moved)
+            _objGlobal.DelCheckNecessaryFKParameters = OpusGlobal_CheckNecessaryFKParameters;
+            // line 50 (after the lines above were moved)
+            _objGlobal.DelOpenCertificate = OpusGlobal_OpenCertificate;
+            // line 49 (after the lines above were moved)
+            _objGlobal.DelOpenCertificateList = OpusGlobal_OpenCertificateList;
+            // line 48 (after the lines above were moved)
+            _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
+            // line 47 (after the lines above were moved)
+            _objGlobal.DelOpenSeTVR2008Conditions = OpusGlobal_OpenSeTVR2008Conditions;
+            // line 105 (after the lines above were moved)
+            this.mnuPreDefDentalContract.Click += new EventHandler(this.mnuPreDefDentalContract_Click);
         }
 
     }

@@ -890,17 +890,69 @@ namespace OPUS.Main
             }
         }//End Method
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        /// <summary>
+        /// Handles the Click-event for the UI: Pre-defined - Subscriptions.
+        /// </summary>
+        private void OpenPreDefDentalContract(object sender, System.EventArgs e)
+        {
+            try
+            {
                 new UISeTVR2008().OpenPreDefDentalContract();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }//End Method
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        /// <summary>
+        /// Handles the Click-event for the UI: Cost Analysis/Certificate.
+        /// </summary>
+        private void OpenCertificate(object sender, System.EventArgs e)
+        {
+            try
+            {
                 new UISeTVR2008().OpenCertificate(this);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        /// <summary>
+        /// Handles the Click-event for the UI: Certificates.
+        /// </summary>
+        private void OpenCertificateList(object sender, System.EventArgs e)
+        {
+            try
+            {
                 new UISeTVR2008().OpenCertificateList(this);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        /// <summary>
+        /// Handles the Click-event for the UI: TVR validation conditions.
+        /// </summary>
+        private void OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
+        {
+            try
+            {
                 new UISeTVR2008().OpenSeTVR2008Conditions(e.ParentForm, e.ConditionText);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
 
         // waits for: 'UISeTVR2008' does not contain a definition for 'OpenSeTVR2008ToothPosition' and no accessible extension method 'OpenSeTVR2008ToothPosition' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
@@ -921,8 +973,21 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        /// <summary>
+        /// Handles the Click-event for the UI:Necessary Forskottssystemet-Parameters.
+        /// </summary>
+        private void CheckNecessaryFKParameters(object sender, System.EventArgs e)
+        {
+            try
+            {
                 new UISeTVR2008().CheckNecessaryFKParameters();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
 
         // waits for: 'UISeTVR2008' does not contain a definition for 'ValidateRequest' and no accessible extension method 'ValidateRequest' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
@@ -1108,8 +1173,23 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        /// <summary>
+        /// Handles the Click-event for the UI: Open Patient.
+        /// </summary>
+        private void OpenFKPatient(object sender, OpusFormEventArgs e)
+        {
+            try
+            {
+                // The sender must be a Form. Any other sender throws on the cast, and the error
+                // goes to HandleError.
                 new UISeTVR2008().OpenFKPatientActor((Form)sender,e.PatientID);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
 
         // waits for: The type or namespace name 'frm_StatusAjour' could not be found
         /// <summary>

@@ -142,76 +142,6 @@ namespace OPUS.Main
 
 
 
-        /// <summary>
-        /// Handles the Click-event for the UI: Pre-defined - Subscriptions.
-        /// </summary>
-        private void OpenPreDefDentalContract(object sender, System.EventArgs e)
-        {
-            try
-            {
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }//End Method
-
-        /// <summary>
-        /// Handles the Click-event for the UI: Cost Analysis/Certificate.
-        /// </summary>
-        private void OpenCertificate(object sender, System.EventArgs e)
-        {
-            try
-            {
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        /// <summary>
-        /// Handles the Click-event for the UI: Certificates.
-        /// </summary>
-        private void OpenCertificateList(object sender, System.EventArgs e)
-        {
-            try
-            {
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        /// <summary>
-        /// Handles the Click-event for the UI: TVR validation conditions.
-        /// </summary>
-        private void OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
-        {
-            try
-            {
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-
-        /// <summary>
-        /// Handles the Click-event for the UI:Necessary Forskottssystemet-Parameters.
-        /// </summary>
-        private void CheckNecessaryFKParameters(object sender, System.EventArgs e)
-        {
-            try
-            {
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
 
 
@@ -219,21 +149,11 @@ namespace OPUS.Main
 
 
 
-        /// <summary>
-        /// Handles the Click-event for the UI: Open Patient.
-        /// </summary>
-        private void OpenFKPatient(object sender, OpusFormEventArgs e)
-        {
-            try
-            {
-                // The sender must be a Form. Any other sender throws on the cast, and the error
-                // goes to HandleError.
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
+
+
+
+
+
 
         #endregion
 

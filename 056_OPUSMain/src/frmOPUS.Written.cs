@@ -48,11 +48,6 @@ namespace OPUS.Main
             _objGlobal.PatientOPGDateRefreshed += OpusGlobal_PatientOPGDateRefreshed;
             _objGlobal.PatientXRayDateRefreshed += OpusGlobal_PatientXRayDateRefreshed;
             _objGlobal.TeamsRefreshed += OpusGlobal_TeamsRefreshed;
-            _objGlobal.DelCheckNecessaryFKParameters = OpusGlobal_CheckNecessaryFKParameters;
-            _objGlobal.DelOpenCertificate = OpusGlobal_OpenCertificate;
-            _objGlobal.DelOpenCertificateList = OpusGlobal_OpenCertificateList;
-            _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
-            _objGlobal.DelOpenSeTVR2008Conditions = OpusGlobal_OpenSeTVR2008Conditions;
             _objGlobal.UserMessage_ShowError = OpusGlobal_UserMessage_ShowError;
             _objGlobal.UserMessage_ShowInformation = OpusGlobal_UserMessage_ShowInformation;
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
@@ -112,7 +107,6 @@ namespace OPUS.Main
             SetUp(this.mnuActiveProvInfo, "mnuActiveProvInfo", "Provider info");
             SetUp(this.mnuDentalRecordSetup, "mnuDentalRecordSetup", "Dental record");
             SetUp(this.mnuPreDefDentalContract, "mnuPreDefDentalContract", "Predefined dental contracts");
-            this.mnuPreDefDentalContract.Click += new EventHandler(this.mnuPreDefDentalContract_Click);
             SetUp(this.mnuPrescriptionListsOwn, "mnuPrescriptionListsOwn", "Prescription lists");
             SetUp(this.mnuPrintoutTextsPerBusiness, "mnuPrintoutTextsPerBusiness", "Printout texts");
             SetUp(this.mnuSMSInfo, "mnuSMSInfo", "SMS information");
