@@ -5,6 +5,9 @@ namespace OPUS.Main
 {
     public enum ActorCreationType
     {
-        Imported = 2
+        Imported = 2,
+        // 007's clsAnnouncement gives patients it creates from a notice UserDefined; 022's
+        // AnnouncementFetcher, which does the same job, sets CreationType 3.
+        UserDefined = 3
     }
 }

@@ -9,6 +9,8 @@ namespace OPUS.BusinessLogic.Enums
     public enum AutoReadStatusType
     {
         _0_Unknown = 0,
+        // 007's BAutoReadHeaders names the starting status Ingen where 017's has _0_Unknown.
+        Ingen = 0,
         Ok = 1,
         OkWithWarning = 2,
         Warnings = 2,
@@ -20,5 +22,7 @@ namespace OPUS.BusinessLogic.Enums
         // 007's modAutoReader.DisplayErrorMessage names the error status Error.
         Error = 4,
         _5_Error = 5,
+        // 007's BAutoReadHeaders.GetRecordForOutputToFile names Systemfeil where 017's has _5_Error.
+        Systemfeil = 5,
     }
 }
