@@ -35,6 +35,14 @@ Partial Module modAutoReader
         opNBBS
         opSEBGMax
         opTotalIN
+        ' Names DBAutoRead uses that stand nowhere else: opBGMax and opBGFinnerTotalIn are taken as
+        ' the BGMax and TotalIN systems above; opOCRGiro, opSENonStandard and opOCRGiroNedlastning
+        ' have no value in the first commit and get new ones (9 is opP27 in 017's twin enum).
+        opBGMax = opSEBGMax
+        opBGFinnerTotalIn = opTotalIN
+        opOCRGiro = 10
+        opSENonStandard = 11
+        opOCRGiroNedlastning = 12
     End Enum
 
     Public Enum PaymentType

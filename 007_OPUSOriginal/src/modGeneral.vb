@@ -16,5 +16,12 @@ Partial Module modGeneral
         End If
     End Function
 
+    ''' <summary>
+    ''' DBNull becomes 0; any other value is converted to Double (as 017's modGeneral.IfNullDouble).
+    ''' </summary>
+    Public Function IfNullDouble(ByRef Felt As Object) As Double
+        If Not IsDBNull(Felt) Then Return CDbl(Felt) Else Return 0
+    End Function
+
 
 End Module
