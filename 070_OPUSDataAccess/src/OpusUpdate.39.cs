@@ -387,20 +387,6 @@ namespace OPUS.DataAccess {
                                     Entity.PatientNoBatch_Canceled.GetHashCode(), true);
         }
 
-        [OpusDB(2019, OpusAppVer.Opus70, 2019, OPUS.Main.OpusBuild.General)]
-        public void Update2019()
-        {
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
-                                    StaticData.TreatmentCode.Erstatningssak_u_fritak, true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
-                                    StaticData.TreatmentCode.Rußfilter, true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
-                                    StaticData.TreatmentCode.Foskamon, true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
-                                    StaticData.TreatmentCode.Uføretrygd_IUP, true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
-                                    StaticData.TreatmentCode.uUro_IUP, true);
-        }
 
         [OpusDB(2020, OpusAppVer.Opus71, 2020, OPUS.Main.OpusBuild.General)]
         public void Update2020()
