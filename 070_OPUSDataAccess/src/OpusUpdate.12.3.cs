@@ -10,163 +10,9 @@ namespace OPUS.DataAccess
 {
     partial class OpusUpdate
     {
-        [OpusDB(1791, OpusAppVer.Opus70, 1791)]
-        public void Update1791()
-        {
-            int iReturnValue = 0;
-            string sMsg = "";
-            string sSQL = "Select BIN from INI where ID = 1";
-            object ob = MSSQLDM.ExecuteSQLScalar(sSQL, ref iReturnValue, ref sMsg);
 
-            if (ob != null)
-            {
-                // BIN is stored as bytes, so it is read back as UTF-16 text before parsing. A
-                // non-byte-array value would throw on this cast.
-                BinReaderClassic binReader = new BinReaderClassic(System.Text.Encoding.Unicode.GetString((byte[])ob));
-                if (binReader.TypeofBinfile() == 2)
-                {
-                    // RespEmployee_ID must accept NULL before the conversion runs, because the
-                    // second batch treats NULL the same as 0.
-                    MSSQLDM.ExecuteSQL("ALTER TABLE [dbo].[BookingObject] ALTER COLUMN [RespEmployee_ID] INT NULL", ref iReturnValue, ref sMsg);
-                    // This conversion runs before the resource batches so that the bookings it
-                    // produces also get a Resource_ID below.
-                    DM.RunConvert("Convert7042_TimeavtaleToBookingWhereBIDIsNull");
 
-                    // Each transaction parks the source ActorID in Resource.Description as text so
-                    // bookings can be joined back to the new resource. The column is reset to an
-                    // empty string at the end. Clearing it before the second transaction keeps
-                    // business ActorIDs from matching employee rows. The resource subqueries in
-                    // these UPDATE statements must return at most one row each, or SQL Server
-                    // raises an error. A booking with no match gets a NULL Resource_ID.
-                    this.MSSQLDM.ExecuteSQL(
-                     "BEGIN TRAN " +
-                     "INSERT [Resource] " +
-                     "       ([Room_ID], " +
-                     "        [ResourceName], " +
-                     "        Description) " +
-                     "SELECT 1, " +
-                     "       DisplayedName, " +
-                     "       ActorID " +
-                     "FROM   Business " +
-                     "UPDATE BookingObject " +
-                     "SET    Resource_ID = (SELECT ResourceID " +
-                     "                      FROM   [Resource] " +
-                     "                             INNER JOIN BaseBookingObject " +
-                     "                               ON Business_ID = Cast(Resource.Description AS INT) " +
-                     "                                  AND BookingObject.BookingID = BaseBookingObject.BaseBookingID) " +
-                     "WHERE  RespEmployee_ID = 0 " +
-                     "        OR RespEmployee_ID IS NULL " +
-                     "UPDATE Resource " +
-                     "SET    Description = '' " +
-                     "COMMIT TRAN " +
 
-                     "BEGIN TRAN " +
-                     "INSERT [Resource] " +
-                     "       ([Room_ID], " +
-                     "        [ResourceName], " +
-                     "        Description) " +
-                     "SELECT 1, " +
-                     "       RIGHT('0000' + Convert(varchar, EmployeeNo), 4) + ' ' + FirstName + ' ' + LastName, " +
-                     "       ActorID " +
-                     "FROM   Employee " +
-                     "WHERE  ActorID IN (SELECT DISTINCT RespEmployee_ID " +
-                     "                   FROM   BookingObject " +
-                     "                   WHERE  RespEmployee_ID > 0) " +
-                     "UPDATE BookingObject " +
-                     "SET    Resource_ID = (SELECT ResourceID " +
-                     "                      FROM   [Resource] " +
-                     "                      WHERE  RespEmployee_ID = Cast(Resource.Description AS INT)) " +
-                     "WHERE  RespEmployee_ID > 0 " +
-                     "INSERT lnkEmployeeResource " +
-                     "       (Employee_ID, " +
-                     "        Resource_ID, " +
-                     "        Priority) " +
-                     "SELECT ActorID, " +
-                     "       ResourceID, " +
-                     "       0 " +
-                     "FROM   [Resource] " +
-                     "       INNER JOIN Employee " +
-                     "         ON ActorID = Cast(Resource.Description AS INT) " +
-                     "UPDATE Resource " +
-                     "SET    Description = '' " +
-                     "COMMIT TRAN ",
-                     ref iReturnValue, ref sMsg);
-                }
-            }
-        }
-
-        [OpusDB(1792, OpusAppVer.Opus62, 1792)]
-        public void Update1792()
-        {
-            // Registers the BookingObject entity in the predefined PermissionEntity data using the
-            // enum's hash code as the key.
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"],
-                Main.Entity.BookingObject.GetHashCode(), true);
-        }
-
-        [OpusDB(1793, OpusAppVer.Opus70, 1793)]
-        public void Update1793()
-        {
-            int iReturnValue = 0;
-            string sMsg = "";
-
-            // The column is added before the views are refreshed, so that views selecting from
-            // MainActor pick it up. Refreshing first would leave their column metadata stale.
-            if (!DM.ObjectExist(ObjectType.Column, "MainActor", "EmailExtranet"))
-                DM.CreateField("MainActor", "EmailExtranet");
-            //Customer
-            MSSQLDM.ExecuteSQLScalar("sp_refreshview Customer ", ref iReturnValue, ref sMsg);
-            //Employee
-            MSSQLDM.ExecuteSQLScalar("sp_refreshview Employee ", ref iReturnValue, ref sMsg);
-            //Patient
-            MSSQLDM.ExecuteSQLScalar("sp_refreshview Patient ", ref iReturnValue, ref sMsg);
-
-            // Uses the database culture from the login, not the UI culture, when refreshing the
-            // social insurance offices.
-            Supply SupplyOut = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
-            SupplyOut.SpecialFunctionUpdateSocialInsuranceOffices();
-        }
-
-        [OpusDB(1794, OpusAppVer.Opus70, 1794)]
-        public void Update1794()
-        {
-            //ResourceType ResourceTypeID
-            if (!DM.ObjectExist(ObjectType.Column, "Resource", "ResourceType"))
-                DM.CreateField("Resource", "ResourceType");
-            // Both columns must exist before the data update below writes to them.
-            if (!DM.ObjectExist(ObjectType.Column, "Resource", "ResourceTypeID"))
-                DM.CreateField("Resource", "ResourceTypeID");
-
-            DM.CreateSP("SelectEmployeeResourceByEmployeeID");
-
-            int iReturnValue = 0;
-            string sMsg = "";
-            string sSQL = "Select BIN from INI where ID = 1";
-            object ob = MSSQLDM.ExecuteSQLScalar(sSQL, ref iReturnValue, ref sMsg);
-
-            if (ob != null)
-            {
-                BinReaderClassic binReader = new BinReaderClassic(System.Text.Encoding.Unicode.GetString((byte[])ob));
-                // Resources whose name equals a business DisplayedName are tagged as type 2 and
-                // given that business's actorID. The match is by name only. If two businesses
-                // share a DisplayedName, the scalar subquery returns more than one row and the
-                // statement fails. Resources with no matching business get a NULL ResourceTypeID.
-                if (binReader.TypeofBinfile() == 2)
-                {
-                    this.MSSQLDM.ExecuteSQL(
-                     "UPDATE Resource " +
-                     "SET    ResourceType = 2 " +
-                     "WHERE  ResourceName IN (SELECT DisplayedName " +
-                     "                        FROM   Business) " +
-                     "UPDATE Resource " +
-                     "SET    ResourceTypeID = (SELECT actorID " +
-                     "                         FROM   Business " +
-                     "                         WHERE  DisplayedName = ResourceName) " +
-                     "",
-                     ref iReturnValue, ref sMsg);
-                }
-            }
-        }
 
         [OpusDB(1795, OpusAppVer.Opus70, 1795)]
         public void Update1795()
@@ -203,50 +49,12 @@ namespace OPUS.DataAccess
                 DM.CreateTable("MessageCentral");
         }
 
-        [OpusDB(1799, OpusAppVer.Opus70, 1799)]
-        public void Update1799()
-        {
-            // Both message settings are upserted into the predefined Setting table; the true
-            // argument is passed to each call the same way.
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
-                Convert.ToInt32(SettingID.MessageSender), true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
-                Convert.ToInt32(SettingID.MessageReceiver), true);
-        }
 
         #region opus70.17.4.elpatch
 
-        [OpusDB(1800, OpusAppVer.Opus70, 1800)]
-        public void Update1800()
-        {
-            // Four e-health payment item codes are added to the predefined ItemCode data.
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"],
-                Convert.ToInt32(ItemCodeID.EHealthPaymentCodeStringField), true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"],
-                Convert.ToInt32(ItemCodeID.EHealthPaymentCodeIntField), true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"],
-                Convert.ToInt32(ItemCodeID.EHealthDogPaymentInfoStringField), true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"],
-                Convert.ToInt32(ItemCodeID.EHealthDogPaymentInfoIntField), true);
-        }
 
         #endregion opus70.17.4.elpatch
 
-        /// <summary>
-        /// This step also carries a build requirement in its attribute, unlike its neighbours.
-        /// </summary>
-        [OpusDB(1801, OpusAppVer.Opus70, 1801, OPUS.Main.OpusBuild.General)]
-        public void Update1801()
-        {
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
-                Convert.ToInt32(SettingID.ExternalBBSServer), true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
-                Convert.ToInt32(SettingID.ExternalBBSPort), true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
-                Convert.ToInt32(SettingID.ExternalBBSPath), true);
-            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
-                Convert.ToInt32(SettingID.RemittanceProcessedFolder), true);
-        }
 
         [OpusDB(1802, OpusAppVer.Opus70, 1802)]
         public void Update1802()
@@ -464,25 +272,6 @@ namespace OPUS.DataAccess
             this.DM.RunConvert("Convert7050UpdateBBSWrapperPath");
         }
 
-        [OpusDB(1816, OpusAppVer.Opus70, 1816)]
-        public void Update1816()
-        {
-            int iReturnValue = 0;
-            string sMsg = "";
-            string sSQL = "Select BIN from INI where ID = 1";
-
-            object ob = MSSQLDM.ExecuteSQLScalar(sSQL, ref iReturnValue, ref sMsg);
-
-            if (ob != null)
-            {
-                BinReaderClassic binReader = new BinReaderClassic(System.Text.Encoding.Unicode.GetString((byte[])ob));
-                if (binReader.TypeofBinfile() == 2)
-                {
-                    // The conversion is gated by the same BIN type check as step 1791.
-                    this.DM.RunConvert("Convert7043RemoveStol1");
-                }
-            }
-        }
 
         [OpusDB(1817, OpusAppVer.Opus70, 1817)]
         public void Update1817()

@@ -209,13 +209,6 @@ namespace OPUS.DataAccess
             DM.CreateView("PivotPatient");
         }
 
-        [OpusDB(1898, OpusAppVer.Opus70, 1898, OPUS.Main.OpusBuild.General)]
-        public void Update1898()
-        {
-            Supply sup = new Supply(this.MSSQLDM.LoginInfo.DBCulture);
-            sup.LoginInfo = this.MSSQLDM.LoginInfo;
-            sup.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.UpdateEmptyValues);
-        }
 
         [OpusDB(1899, OpusAppVer.Opus70, 1899, OPUS.Main.OpusBuild.General)]
         public void Update1899()

@@ -10,20 +10,6 @@ namespace OPUS.DataAccess
     partial class OpusUpdate
     {
         #region 498-001-104 enhancement
-        /// <summary>
-        /// InsuranceKindTypeCode2 corresponds to 495 regarding BusinessEntity UseSocialIndividualNumber
-        /// </summary>
-        [OpusDB((short)1471, OpusAppVer.Opus60, (short)1471, OPUS.Main.OpusBuild.General)]
-        public void Update1471()
-        {
-            // The social insurance update runs only when the database started at a version above
-            // 60000.
-            if (DM.DB.StartDBVer > 60000)
-            {
-                var supply = new Supply.Supply(this.MSSQLDM.LoginInfo.DBCulture) { LoginInfo = this.MSSQLDM.LoginInfo };
-                supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.All);
-            }
-        }
         #endregion
 
         #region Update1472
@@ -46,20 +32,6 @@ namespace OPUS.DataAccess
 
         #region Update1474
 
-        /// <summary>
-        /// InsuranceKindTypeCode2 corresponds to 495 regarding BusinessEntity UseSocialIndividualNumber
-        /// </summary>
-        [OpusDB((short)1474, OpusAppVer.Opus60, (short)1474, OPUS.Main.OpusBuild.General)]
-        public void Update1474()
-        {
-            // The social insurance update runs only when the database started at a version above
-            // 60000.
-            if (DM.DB.StartDBVer > 60000)
-            {
-                var supply = new Supply.Supply(this.MSSQLDM.LoginInfo.DBCulture) { LoginInfo = this.MSSQLDM.LoginInfo };
-                supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.All);
-            }
-        }
         #endregion
 
         #region Update1476
@@ -398,25 +370,6 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Update1499
-        /// <summary>
-        /// Addresstype expand, Get rid of postalcode funktionality
-        /// </summary>
-        [OpusDB((short)1499, OpusAppVer.Opus62, (short)1499, OPUS.Main.OpusBuild.General)]
-        public void Update1499()
-        {
-            // Addresstype expand, Get rid of postalcode funktionality
-            DM.CreateView("Customer");
-            DM.CreateView("Business");
-            DM.CreateView("Enterprise");
-            DM.CreateView("Guardian");
-
-            DM.DeleteView("AddressView");
-            DM.CreateSP("SelectAddressByID");
-            DM.CreateSP("SelectAddressByType");
-
-            var supply = new Supply.Supply(this.MSSQLDM.LoginInfo.DBCulture) { LoginInfo = this.MSSQLDM.LoginInfo };
-            supply.SpecialFunctionUpdateZipcode();
-        }
 
         #endregion
 
@@ -887,12 +840,6 @@ namespace OPUS.DataAccess
         #endregion
 
         #region Update1523
-        [OpusDB((short)1523, OpusAppVer.Opus62, (short)1523, OPUS.Main.OpusBuild.General)]
-        public void Update1523()
-        {
-            DM.CreateView(TempTableType.RecordTextView.ToString());
-            
-        }
         #endregion
 
         #region Update1524
