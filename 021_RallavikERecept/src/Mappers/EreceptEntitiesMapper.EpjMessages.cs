@@ -5,6 +5,7 @@ using System.Collections.Generic;
 using System.Data;
 using OPUS.BusinessLogic.Entities.Eprescription;
 using Rallavik.ERecept.EreceptEntities;
+using LoginInfo = Rallavik.ERecept.EreceptEntities.LoginInfo;
 using OPUS.BusinessLogic.Extensions;
 using OPUS.General;
 using OPUS.Global;

@@ -1,9 +1,7 @@
 using System;
 using System.Data;
-using OPUS.BusinessLogic.Entities.Clinical.Patient.Vitalis;
 using OPUS.BusinessLogic.Interfaces;
 using OPUS.Global;
-using OPUS.ProxyServices;
 using Rallavik.ERecept.Adapters;
 
 namespace Rallavik.ERecept.Poller

@@ -3,6 +3,10 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
 {
     public enum EPrescriptionCaveItemType
     {
-        BrandedDrug = 1
+        BrandedDrug = 1,
+        // 021's CAVE mapper names the FM's item kinds: a branded drug (LegemiddelMerkevare) is BrandedDrug above.
+        LegemiddelMerkevare = BrandedDrug,
+        Virkestoff = 2,
+        ATC = 3
     }
 }

@@ -3,6 +3,7 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
 {
     public enum EPrescriptionType
     {
-
+        Medication = 0,
+        Product = 1
     }
 }

@@ -4,6 +4,21 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
     public enum EprescriptionErrorCode
     {
         NONE = 0,
-        USER_NOT_AUTHORIZED = 1
+        USER_NOT_AUTHORIZED = 1,
+        // The FM's return codes (Returkode) that 021's reply mapper converts: OK and AUT_FEIL are the two codes the
+        // controllers above test under their own names; the first commit gives no number for the others (new).
+        OK = NONE,
+        AUT_FEIL = USER_NOT_AUTHORIZED,
+        ATA_FEIL = 2,
+        POL_FEIL = 3,
+        ERP_FEIL = 4,
+        EAA_FEIL = 5,
+        TILG_FEIL = 6,
+        TEKN_FEIL = 7,
+        TX_FEIL = 8,
+        SIK_FEIL = 9,
+        // 032's e-prescription helper names OK AllGood; PatientNotSubscribed has no FM code in the first commit (new).
+        AllGood = OK,
+        PatientNotSubscribed = 10
     }
 }

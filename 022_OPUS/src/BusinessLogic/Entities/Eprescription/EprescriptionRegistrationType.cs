@@ -5,6 +5,14 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
     {
         iRp = 1,
         eRp = 2,
-        NotFoundInFM = 3
+        NotFoundInFM = 3,
+        // The FM's registration types as 021's reply mapper names them ("iRp", "eRp" are the two above; the rest new).
+        IRP = iRp,
+        ERP = eRp,
+        ERP_URP = 4,
+        URP = 5,
+        FRP = 6,
+        TRP = 7,
+        REG = 8
     }
 }
