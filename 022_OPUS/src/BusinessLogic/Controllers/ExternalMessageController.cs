@@ -11,7 +11,7 @@ using OPUS.BusinessLogic.Entities;
 
 namespace OPUS.BusinessLogic.Controllers
 {
-    public class ExternalMessageController
+    public partial class ExternalMessageController
     {
         /// <summary>
         /// Saves the attachments as files of the message: stored ones keep their file, new ones are

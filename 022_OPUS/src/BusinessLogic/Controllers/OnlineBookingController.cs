@@ -12,7 +12,7 @@ using OPUS.General;
 
 namespace OPUS.BusinessLogic.Controllers
 {
-    public class OnlineBookingController
+    public partial class OnlineBookingController
     {
         internal const string strChryptoKey = "OPUSChrypto";
         internal const string strChryptoIDKey = "OPUSChryptoID";

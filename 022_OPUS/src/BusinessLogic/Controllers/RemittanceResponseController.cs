@@ -1,5 +1,8 @@
 // Written from its callers (Facade.RemittanceResponse, the message service, the response window):
 // the controller of the remittance responses; Swedish responses follow the Swedish remittance rules.
+using System.Xml.Linq;
+using OPUS.BusinessLogic.Helpers;
+
 namespace OPUS.BusinessLogic.Controllers
 {
     public class RemittanceResponseController
@@ -25,6 +28,30 @@ namespace OPUS.BusinessLogic.Controllers
         public bool CheckReceiverCompanyExists(Entities.ExternalMessage message)
         {
             return message.Business_ID > 0;
+        }
+
+        /// <summary>
+        /// The organisation number of the service provider of a response (the receiver it names), as for a remittance.
+        /// </summary>
+        public string GetOrganisationNumberFromXml(XDocument xml)
+        {
+            return new KITHDataMappingHelper().GetOrganisationNumberFromXml(xml, ServType.ServProvider);
+        }
+
+        /// <summary>
+        /// The department of the service provider of a response: 0 - department number, 1 - department typeid.
+        /// </summary>
+        public string[] GetDepartmentNumberFromXml(XDocument xml)
+        {
+            return new KITHDataMappingHelper().GetDepartmentNumberFromXml(xml, ServType.ServProvider);
+        }
+
+        /// <summary>
+        /// The employee of the service provider of a response: 0 - employee id, 1 - employee typeid.
+        /// </summary>
+        public string[] GetEmployeeIDFromXml(XDocument xml)
+        {
+            return new KITHDataMappingHelper().GetEmployeeIDFromXml(xml, ServType.ServProvider);
         }
     }
 }

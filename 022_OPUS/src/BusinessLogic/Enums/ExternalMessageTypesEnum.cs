@@ -28,6 +28,27 @@ namespace OPUS.BusinessLogic.Enums
         Recall = 23,
         Reminder = 24,
         DocumentationAid = 25,
-        Unknown = 26
+        Unknown = 26,
+
+        // The names the message service (028) routes and tests by (TargetSystemController, MessageService.TestTransferMessage);
+        // values of their own, so that each name keeps its own text where the type is stored by name.
+        Remittance = 27,                // KITH referral (henvisning) received
+        RemittanceResponse = 28,        // KITH discharge report (epikrise) answering a referral
+        XmlApprec = 29,                 // KITH application receipt (AppRec)
+        Egenandelsforsresponse = 30,    // HELFO answer to a patient's co-payment query (EgenandelSvar)
+        Oppgjoersdialog = 31,           // HELFO settlement dialogue
+        Varselhendelse = 32,            // notice: event
+        Varselbestilling = 33,          // notice: order
+        Varselrespons = 34,             // notice: response
+        Status = 35,                    // status message
+        CallDentistRequest = 36,        // referral to the dentist (test message: a henvisning)
+        TreatmentObjectiveMessage = 37, // discharge report to the dentist (test message: an epikrise)
+        TreatmentAccountResponse = 38,  // AppRec approving a treatment account (settlement)
+        TreatmentAccountError = 39,     // AppRec with an error in a treatment account
+        TreatmentRequestAccepted = 40,
+        TreatmentRequestDeclined = 41,
+        TreatmentAccountRequest = 42,   // treatment account sent from the program
+        TreatmentRequest = 43,          // referral sent from the program
+        TreatmentObjective = 44         // discharge report sent from the program
     }
 }
