@@ -235,4 +235,47 @@ namespace OPUS.DataAccess
 			}
 		}
 	}
+
+	// ItemCode's own columns as the procedures join them (ItemCodeID, ItemCodeGroup_ID) and as
+	// Update1174 (OpusUpdate.2.3) writes them (FullName gets the resource's right text, as the
+	// seed's first text does; ShortName). Only the ItemCode table: the ItemCodeGroup and
+	// TreatmentCode seeds (OpusDBPredef.4/.6) wait for enum members of their own.
+	[Serializable]
+	public partial class DSItemCode : DataSet
+	{
+		public DSItemCode()
+		{
+			DataSetName = "DSItemCode";
+			Tables.Add(new ItemCodeDataTable());
+		}
+
+		public ItemCodeDataTable ItemCode
+		{
+			get { return (ItemCodeDataTable)Tables["ItemCode"]; }
+		}
+
+		[Serializable]
+		public class ItemCodeDataTable : DataTable
+		{
+			public ItemCodeDataTable() : base("ItemCode")
+			{
+				Columns.Add("ID", typeof(int));
+				Columns.Add("ItemCodeID", typeof(int));
+				Columns.Add("ItemCodeGroup_ID", typeof(int));
+				Columns.Add("FullName", typeof(string));
+				Columns.Add("ShortName", typeof(string));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["ItemCodeID"] };
+			}
+
+			public DataRow AddItemCodeRow(int ID, int ItemCodeID, int ItemCodeGroup_ID, string FullName, string ShortName, short AppVer, short DBVer, OPUS.Main.OpusBuild OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add(ID, ItemCodeID, ItemCodeGroup_ID, FullName, ShortName, AppVer, DBVer, (int)OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+	}
 }
