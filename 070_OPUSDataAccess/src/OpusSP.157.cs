@@ -32,16 +32,16 @@ namespace OPUS.DataAccess
             // any build not listed here all three stay empty strings.
             switch (this.DB.CurrentBuild)
             {
-                case (Main.OpusBuild.Sollatro):
-                case (Main.OpusBuild.Ixvarex):
+                case (OPUS.Main.OpusBuild.InternalSweden):
+                case (OPUS.Main.OpusBuild.Sweden):
                     temp1 = "InsuranceRatesSe";
                     // The trailing comma is needed because the CASE expression for Active follows
                     // directly after these columns.
                     temp2 = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     temp3 = "";
                     break;
-                case (Main.OpusBuild.Midt):
-                case (Main.OpusBuild.Ixmerex):
+                case (OPUS.Main.OpusBuild.InternalNorway):
+                case (OPUS.Main.OpusBuild.Norway):
                     temp1 = "InsuranceRatesNo";
                     // This column list ends with a comma and a space because the generated Active
                     // column is appended straight after it.
@@ -50,12 +50,12 @@ namespace OPUS.DataAccess
                     // after the join, so their row order is not fixed.
                     temp3 = "		ORDER BY InsuranceRatesNo.SortIndex;";
                     break;
-                case (Main.OpusBuild.Jalvara):
+                case (OPUS.Main.OpusBuild.Finland):
                     temp1 = "InsuranceRatesFi";
                     temp2 = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     temp3 = "";
                     break;
-                case (Main.OpusBuild.Island):
+                case (OPUS.Main.OpusBuild.Iceland):
                     temp1 = "InsuranceRatesIs";
                     temp2 = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     temp3 = "";

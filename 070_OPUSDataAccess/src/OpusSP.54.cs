@@ -26,14 +26,14 @@ namespace OPUS.DataAccess
             // three are spliced into one query.
             switch(DB.CurrentBuild)
             {
-                case OpusBuild.ServerSE:
-                case OpusBuild.ClientSE:
+                case OpusBuild.InternalSweden:
+                case OpusBuild.Sweden:
                     tableName = "InsuranceRatesSe";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     customOrder = @"";
                     break;
-                case OpusBuild.ServerNO:
-                case OpusBuild.ClientNO:
+                case OpusBuild.InternalNorway:
+                case OpusBuild.Norway:
                     tableName = "InsuranceRatesNo";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, [Description], InsuranceRatesNo.RateLow, InsuranceRatesNo.Rate, InsuranceRatesNo.RateHigh, InsuranceRatesNo.RateHour, InsuranceRatesNo.Amount, InsuranceRatesNo.InsuranceType, ";
                     // Only this build orders the insurance rows. It also ends the statement with a
@@ -41,12 +41,12 @@ namespace OPUS.DataAccess
                     // new statement.
                     customOrder = @"		ORDER BY InsuranceRatesNo.SortIndex;";
                     break;
-                case OpusBuild.ClientIS:
+                case OpusBuild.Iceland:
                     tableName = "InsuranceRatesIs";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     customOrder = @"";
                     break;
-                case OpusBuild.ClientFI:
+                case OpusBuild.Finland:
                     tableName = "InsuranceRatesFi";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     customOrder = @"";
@@ -183,24 +183,24 @@ namespace OPUS.DataAccess
 
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.ServerSE:
-                case OpusBuild.ClientSE:
+                case OpusBuild.InternalSweden:
+                case OpusBuild.Sweden:
                     tableName = "InsuranceRatesSe";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     customOrder = @"";
                     break;
-                case OpusBuild.ServerNO:
-                case OpusBuild.ClientNO:
+                case OpusBuild.InternalNorway:
+                case OpusBuild.Norway:
                     tableName = "InsuranceRatesNo";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, [Description], InsuranceRatesNo.RateLow, InsuranceRatesNo.Rate, InsuranceRatesNo.RateHigh, InsuranceRatesNo.RateHour, InsuranceRatesNo.Amount, InsuranceRatesNo.InsuranceType, ";
                     customOrder = @"		ORDER BY InsuranceRatesNo.SortIndex;";
                     break;
-                case OpusBuild.ClientIS:
+                case OpusBuild.Iceland:
                     tableName = "InsuranceRatesIs";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     customOrder = @"";
                     break;
-                case OpusBuild.ClientFI:
+                case OpusBuild.Finland:
                     tableName = "InsuranceRatesFi";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     customOrder = @"";
@@ -315,24 +315,24 @@ namespace OPUS.DataAccess
 
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.ServerSE:
-                case OpusBuild.ClientSE:
+                case OpusBuild.InternalSweden:
+                case OpusBuild.Sweden:
                     tableName = "InsuranceRatesSe";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     customOrder = @"";
                     break;
-                case OpusBuild.ServerNO:
-                case OpusBuild.ClientNO:
+                case OpusBuild.InternalNorway:
+                case OpusBuild.Norway:
                     tableName = "InsuranceRatesNo";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, [Description], InsuranceRatesNo.RateLow, InsuranceRatesNo.Rate, InsuranceRatesNo.RateHigh, InsuranceRatesNo.RateHour, InsuranceRatesNo.Amount, InsuranceRatesNo.InsuranceType, ";
                     customOrder = @"		ORDER BY InsuranceRatesNo.SortIndex;";
                     break;
-                case OpusBuild.ClientIS:
+                case OpusBuild.Iceland:
                     tableName = "InsuranceRatesIs";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     customOrder = @"";
                     break;
-                case OpusBuild.ClientFI:
+                case OpusBuild.Finland:
                     tableName = "InsuranceRatesFi";
                     customFields = @"InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     customOrder = @"";

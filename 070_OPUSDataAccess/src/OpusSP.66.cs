@@ -165,16 +165,16 @@ namespace OPUS.DataAccess
             // builds share another.
             switch (DB.CurrentBuild)
             {
-                case OPUS.Main.OpusBuild.EnterpriseSE:
-                case OPUS.Main.OpusBuild.BusinessSE:
+                case OPUS.Main.OpusBuild.InternalSweden:
+                case OPUS.Main.OpusBuild.Sweden:
                     InsuranceRateTable = "InsuranceRatesSe";
                     // Swedish, Finnish and Icelandic builds select the same columns and differ
                     // only in which rate table they join.
                     InsuranceNames = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     end = "";
                     break;
-                case OPUS.Main.OpusBuild.EnterpriseNO:
-                case OPUS.Main.OpusBuild.BusinessNO:
+                case OPUS.Main.OpusBuild.InternalNorway:
+                case OPUS.Main.OpusBuild.Norway:
                     InsuranceRateTable = "InsuranceRatesNo";
                     // The Norwegian column list leaves out InsuranceName and adds the rate columns
                     // from InsuranceRatesNo. It is the only branch that sets end, so only
@@ -185,12 +185,12 @@ namespace OPUS.DataAccess
                     // statement ends at the join with no ordering.
                     end = "\t\tORDER BY InsuranceRatesNo.SortIndex;";
                     break;
-                case OPUS.Main.OpusBuild.BusinessFI:
+                case OPUS.Main.OpusBuild.Finland:
                     InsuranceRateTable = "InsuranceRatesFi";
                     InsuranceNames = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     end = "";
                     break;
-                case OPUS.Main.OpusBuild.BusinessIS:
+                case OPUS.Main.OpusBuild.Iceland:
                     InsuranceRateTable = "InsuranceRatesIs";
                     InsuranceNames = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     end = "";
@@ -318,24 +318,24 @@ namespace OPUS.DataAccess
             // builder.
             switch (DB.CurrentBuild)
             {
-                case OPUS.Main.OpusBuild.EnterpriseSE:
-                case OPUS.Main.OpusBuild.BusinessSE:
+                case OPUS.Main.OpusBuild.InternalSweden:
+                case OPUS.Main.OpusBuild.Sweden:
                     InsuranceRateTable = "InsuranceRatesSe";
                     InsuranceNames = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     end = "";
                     break;
-                case OPUS.Main.OpusBuild.EnterpriseNO:
-                case OPUS.Main.OpusBuild.BusinessNO:
+                case OPUS.Main.OpusBuild.InternalNorway:
+                case OPUS.Main.OpusBuild.Norway:
                     InsuranceRateTable = "InsuranceRatesNo";
                     InsuranceNames = "InsuranceGUID, TS_Insurance, InsuranceCode, [Description], InsuranceRatesNo.RateLow, InsuranceRatesNo.Rate, InsuranceRatesNo.RateHigh, InsuranceRatesNo.RateHour, InsuranceRatesNo.Amount, InsuranceRatesNo.InsuranceType, ";
                     end = "\t\tORDER BY InsuranceRatesNo.SortIndex;";
                     break;
-                case OPUS.Main.OpusBuild.BusinessFI:
+                case OPUS.Main.OpusBuild.Finland:
                     InsuranceRateTable = "InsuranceRatesFi";
                     InsuranceNames = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     end = "";
                     break;
-                case OPUS.Main.OpusBuild.BusinessIS:
+                case OPUS.Main.OpusBuild.Iceland:
                     InsuranceRateTable = "InsuranceRatesIs";
                     InsuranceNames = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
                     end = "";

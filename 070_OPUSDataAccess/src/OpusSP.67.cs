@@ -25,29 +25,29 @@ namespace OPUS.DataAccess
 			// .Insurance_GUID") and the script will not compile as T-SQL.
 			switch (this.DB.CurrentBuild)
 			{
-				case OPUS.Main.OpusBuild.Demo_SE:
+				case OPUS.Main.OpusBuild.InternalSweden:
 				case OPUS.Main.OpusBuild.SE:
 					insuranceRateType = "InsuranceRatesSe";
 										dentalRecordField = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
 										dentalRecordOrderBy = "";
 					break;
-				case OPUS.Main.OpusBuild.Demo_NO:
-				case OPUS.Main.OpusBuild.NO:
+				case OPUS.Main.OpusBuild.InternalNorway:
+				case OPUS.Main.OpusBuild.Norway:
 					insuranceRateType = "InsuranceRatesNo";
 										dentalRecordField = "InsuranceGUID, TS_Insurance, InsuranceCode, [Description], InsuranceRatesNo.RateLow, InsuranceRatesNo.Rate, InsuranceRatesNo.RateHigh, InsuranceRatesNo.RateHour, InsuranceRatesNo.Amount, InsuranceRatesNo.InsuranceType, ";
 										dentalRecordOrderBy = "		ORDER BY InsuranceRatesNo.SortIndex;";
 					break;
-				case OPUS.Main.OpusBuild.IS:
+				case OPUS.Main.OpusBuild.Iceland:
 					insuranceRateType = "InsuranceRatesIs";
 										dentalRecordField = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
 										dentalRecordOrderBy = "";
 					break;
-				case OPUS.Main.OpusBuild.FI:
+				case OPUS.Main.OpusBuild.Finland:
 					insuranceRateType = "InsuranceRatesFi";
 										dentalRecordField = "InsuranceGUID, TS_Insurance, InsuranceCode, InsuranceName, [Description], ";
 										dentalRecordOrderBy = "";
 					break;
-					case OPUS.Main.OpusBuild.UNDEFINED:
+					case OPUS.Main.OpusBuild.None:
 						break;
 					default:
 						break;

@@ -148,7 +148,7 @@ namespace OPUS.DataAccess
                     nthStatus = "NTH as NTH";
                     halsoGruppen = "HealthGroup AS Gruppe";
                     break;
-                case OpusBuild.NewZealand:
+                case OpusBuild.InternalNorway:
                     kuddeDatoNamn = "ClassDate as KlasseDato";
                     kretsIDnamn = "School_ID as KretsID";
                     klassnamn = "Class AS Klasse";
@@ -157,7 +157,7 @@ namespace OPUS.DataAccess
                     nthStatus = "NTH as NTH";
                     halsoGruppen = "HealthGroup AS Gruppe";
                     break;
-                case OpusBuild.Australia:
+                case OpusBuild.Sweden:
                     kuddeDatoNamn = "NULL as KlasseDato";
                     kretsIDnamn = "School_ID as KretsID";
                     klassnamn = "Class AS Klasse";
@@ -166,7 +166,7 @@ namespace OPUS.DataAccess
                     nthStatus = "NULL as NTH";
                     halsoGruppen = "HealthGroup AS Gruppe";
                     break;
-                case OpusBuild.AustraliaA2005:
+                case OpusBuild.InternalSweden:
                     kuddeDatoNamn = "NULL as KlasseDato";
                     kretsIDnamn = "School_ID as KretsID";
                     klassnamn = "Class AS Klasse";
@@ -175,7 +175,7 @@ namespace OPUS.DataAccess
                     nthStatus = "NULL as NTH";
                     halsoGruppen = "HealthGroup AS Gruppe";
                     break;
-                case OpusBuild.Scotland:
+                case OpusBuild.Denmark:
                     kuddeDatoNamn = "Null as KlasseDato";
                     kretsIDnamn = "Null as KretsID";
                     klassnamn = "Null AS Klasse";
@@ -291,7 +291,7 @@ namespace OPUS.DataAccess
                     nthStatus = "NTH as NTH";
                     halsoGruppen = "HealthGroup AS Gruppe";
                     break;
-                case OpusBuild.NewZealand:
+                case OpusBuild.InternalNorway:
                     kuddeDatoNamn = "ClassDate as KlasseDato";
                     kretsIDnamn = "School_ID as KretsID";
                     klassnamn = "Class AS Klasse";
@@ -300,7 +300,7 @@ namespace OPUS.DataAccess
                     nthStatus = "NTH as NTH";
                     halsoGruppen = "HealthGroup AS Gruppe";
                     break;
-                case OpusBuild.Australia:
+                case OpusBuild.Sweden:
                     kuddeDatoNamn = "NULL as KlasseDato";
                     kretsIDnamn = "School_ID as KretsID";
                     klassnamn = "Class AS Klasse";
@@ -309,7 +309,7 @@ namespace OPUS.DataAccess
                     nthStatus = "NULL as NTH";
                     halsoGruppen = "HealthGroup AS Gruppe";
                     break;
-                case OpusBuild.AustraliaA2005:
+                case OpusBuild.InternalSweden:
                     kuddeDatoNamn = "NULL as KlasseDato";
                     kretsIDnamn = "School_ID as KretsID";
                     klassnamn = "Class AS Klasse";
@@ -318,7 +318,7 @@ namespace OPUS.DataAccess
                     nthStatus = "NULL as NTH";
                     halsoGruppen = "HealthGroup AS Gruppe";
                     break;
-                case OpusBuild.Scotland:
+                case OpusBuild.Denmark:
                     kuddeDatoNamn = "Null as KlasseDato";
                     kretsIDnamn = "Null as KretsID";
                     klassnamn = "Null AS Klasse";

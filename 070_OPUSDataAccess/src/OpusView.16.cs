@@ -55,19 +55,19 @@ namespace OPUS.DataAccess
             // listed, leaves tblName empty and gets the placeholder column alone.
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.Opus_Default:
+                case OpusBuild.None:
                     // The leading comma is needed because this text is appended straight after
                     // "Select RecordTextView.*". Each edition's column list must start with one.
                     InsCodeCol = " ,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_U97:
+                case OpusBuild.Default:
                     InsCodeCol = " ,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_UKTV:
+                case OpusBuild.Internal:
                     InsCodeCol = " ,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_NO:
+                case OpusBuild.Norway:
                     tblName = "InsuranceRatesNo";
                     // InsuranceCode and InsuranceName are not qualified. They must stay unique by
                     // name across RecordTextView, the rate table, Pricelist and Insurance, or SQL
@@ -78,32 +78,32 @@ namespace OPUS.DataAccess
                     InsCodeCol += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
 
-                case OpusBuild.Opus_ES:
+                case OpusBuild.InternalNorway:
                     InsCodeCol = " ,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_SE:
+                case OpusBuild.Sweden:
                     tblName = "InsuranceRatesSe";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
 
-                case OpusBuild.Opus_LV:
+                case OpusBuild.InternalSweden:
                     InsCodeCol = " ,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_DK:
+                case OpusBuild.Denmark:
                     tblName = "InsuranceRatesDk";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.Opus_FI:
+                case OpusBuild.Finland:
                     tblName = "InsuranceRatesFi";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund] \n";
                     break;
-                case OpusBuild.Opus_IS:
+                case OpusBuild.Iceland:
                     tblName = "InsuranceRatesIs";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , \n";
                     InsCodeCol += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.Opus_AllOpus:
+                case OpusBuild.General:
                     InsCodeCol = " ,NULL AS InsuranceCode \n";
                     break;
                 default:
@@ -161,20 +161,20 @@ namespace OPUS.DataAccess
 
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.Opus_Default:
+                case OpusBuild.None:
                     // The NULL is cast to uniqueidentifier so that the placeholder has the same
                     // type as PLI.PriceListGUID in the rate editions. A bare NULL in a view is
                     // typed as int.
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_U97:
+                case OpusBuild.Default:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_UKTV:
+                case OpusBuild.Internal:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_NO:
+                case OpusBuild.Norway:
                     tblName = "InsuranceRatesNo";
                     InsCodeCol = " ,PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName,  \n";
                     InsCodeCol += " InsuranceRates.[Amount] as insAmount, InsuranceRates.[Rate] as insRate, InsuranceRates.[RateLow] as insRateLow, \n";
@@ -182,32 +182,32 @@ namespace OPUS.DataAccess
                     InsCodeCol += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
 
-                case OpusBuild.Opus_ES:
+                case OpusBuild.InternalNorway:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID ,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_SE:
+                case OpusBuild.Sweden:
                     tblName = "InsuranceRatesSe";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
 
-                case OpusBuild.Opus_LV:
+                case OpusBuild.InternalSweden:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_DK:
+                case OpusBuild.Denmark:
                     tblName = "InsuranceRatesDk";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.Opus_FI:
+                case OpusBuild.Finland:
                     tblName = "InsuranceRatesFi";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund] \n";
                     break;
-                case OpusBuild.Opus_IS:
+                case OpusBuild.Iceland:
                     tblName = "InsuranceRatesIs";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , \n";
                     InsCodeCol += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.Opus_AllOpus:
+                case OpusBuild.General:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
                 default:
@@ -253,17 +253,17 @@ namespace OPUS.DataAccess
 
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.Opus_Default:
+                case OpusBuild.None:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_U97:
+                case OpusBuild.Default:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_UKTV:
+                case OpusBuild.Internal:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_NO:
+                case OpusBuild.Norway:
                     tblName = "InsuranceRatesNo";
                     InsCodeCol = " ,PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName,  \n";
                     InsCodeCol += " InsuranceRates.[Amount] as insAmount, InsuranceRates.[Rate] as insRate, InsuranceRates.[RateLow] as insRateLow, \n";
@@ -271,34 +271,34 @@ namespace OPUS.DataAccess
                     InsCodeCol += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
 
-                case OpusBuild.Opus_ES:
+                case OpusBuild.InternalNorway:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID ,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_SE:
+                case OpusBuild.Sweden:
                     tblName = "InsuranceRatesSe";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
 
-                case OpusBuild.Opus_LV:
+                case OpusBuild.InternalSweden:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_DK:
+                case OpusBuild.Denmark:
                     tblName = "InsuranceRatesDk";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.Opus_FI:
+                case OpusBuild.Finland:
                     tblName = "InsuranceRatesFi";
                     // The FI rate table must have a HygRefund column from this version on, or
                     // creating the view fails.
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund],InsuranceRates.[HygRefund] \n";
                     break;
-                case OpusBuild.Opus_IS:
+                case OpusBuild.Iceland:
                     tblName = "InsuranceRatesIs";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , \n";
                     InsCodeCol += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.Opus_AllOpus:
+                case OpusBuild.General:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
                 default:
@@ -342,17 +342,17 @@ namespace OPUS.DataAccess
 
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.Opus_Default:
+                case OpusBuild.None:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_U97:
+                case OpusBuild.Default:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_UKTV:
+                case OpusBuild.Internal:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_NO:
+                case OpusBuild.Norway:
                     tblName = "InsuranceRatesNo";
                     InsCodeCol = " ,PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName,  \n";
                     InsCodeCol += " InsuranceRates.[Amount] as insAmount, InsuranceRates.[Rate] as insRate, InsuranceRates.[RateLow] as insRateLow, \n";
@@ -360,34 +360,34 @@ namespace OPUS.DataAccess
                     InsCodeCol += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
 
-                case OpusBuild.Opus_ES:
+                case OpusBuild.InternalNorway:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID ,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_SE:
+                case OpusBuild.Sweden:
                     tblName = "InsuranceRatesSe";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
 
-                case OpusBuild.Opus_LV:
+                case OpusBuild.InternalSweden:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_DK:
+                case OpusBuild.Denmark:
                     tblName = "InsuranceRatesDk";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.Opus_FI:
+                case OpusBuild.Finland:
                     tblName = "InsuranceRatesFi";
                     // The column order here is the order client code sees after RecordTextView's
                     // own columns. New refund columns are added at the end.
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund],InsuranceRates.[HygRefund],InsuranceRates.[VeteranRefund] \n";
                     break;
-                case OpusBuild.Opus_IS:
+                case OpusBuild.Iceland:
                     tblName = "InsuranceRatesIs";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , \n";
                     InsCodeCol += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.Opus_AllOpus:
+                case OpusBuild.General:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
                 default:
@@ -431,17 +431,17 @@ namespace OPUS.DataAccess
 
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.Opus_Default:
+                case OpusBuild.None:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_U97:
+                case OpusBuild.Default:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_UKTV:
+                case OpusBuild.Internal:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_NO:
+                case OpusBuild.Norway:
                     tblName = "InsuranceRatesNo";
                     InsCodeCol = " ,PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName,  \n";
                     InsCodeCol += " InsuranceRates.[Amount] as insAmount, InsuranceRates.[Rate] as insRate, InsuranceRates.[RateLow] as insRateLow, \n";
@@ -449,32 +449,32 @@ namespace OPUS.DataAccess
                     InsCodeCol += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
 
-                case OpusBuild.Opus_ES:
+                case OpusBuild.InternalNorway:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID ,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_SE:
+                case OpusBuild.Sweden:
                     tblName = "InsuranceRatesSe";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
 
-                case OpusBuild.Opus_LV:
+                case OpusBuild.InternalSweden:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_DK:
+                case OpusBuild.Denmark:
                     tblName = "InsuranceRatesDk";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.Opus_FI:
+                case OpusBuild.Finland:
                     tblName = "InsuranceRatesFi";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund] \n";
                     break;
-                case OpusBuild.Opus_IS:
+                case OpusBuild.Iceland:
                     tblName = "InsuranceRatesIs";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , \n";
                     InsCodeCol += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.Opus_AllOpus:
+                case OpusBuild.General:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
                 default:
@@ -545,20 +545,20 @@ namespace OPUS.DataAccess
 
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.Opus_Default:
+                case OpusBuild.None:
                     // insInsuranceSystem is a bare NULL, so in these editions its type is not tied
                     // to PLI.InsuranceSystem. Only insPriceListGUID has its type fixed by the
                     // cast.
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_U97:
+                case OpusBuild.Default:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_UKTV:
+                case OpusBuild.Internal:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_NO:
+                case OpusBuild.Norway:
                     tblName = "InsuranceRatesNo";
                     // The Pricelist table must have an InsuranceSystem column for this view to be
                     // created in the rate editions.
@@ -568,32 +568,32 @@ namespace OPUS.DataAccess
                     InsCodeCol += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
 
-                case OpusBuild.Opus_ES:
+                case OpusBuild.InternalNorway:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem ,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.Opus_SE:
+                case OpusBuild.Sweden:
                     tblName = "InsuranceRatesSe";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
 
-                case OpusBuild.Opus_LV:
+                case OpusBuild.InternalSweden:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.Opus_DK:
+                case OpusBuild.Denmark:
                     tblName = "InsuranceRatesDk";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.Opus_FI:
+                case OpusBuild.Finland:
                     tblName = "InsuranceRatesFi";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund] \n";
                     break;
-                case OpusBuild.Opus_IS:
+                case OpusBuild.Iceland:
                     tblName = "InsuranceRatesIs";
                     InsCodeCol = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , \n";
                     InsCodeCol += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.Opus_AllOpus:
+                case OpusBuild.General:
                     InsCodeCol = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
                 default:

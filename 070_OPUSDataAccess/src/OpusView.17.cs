@@ -30,20 +30,20 @@ namespace OPUS.DataAccess
             // reading those names works on every edition.
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.OpusNo:
+                case OpusBuild.None:
                     // The NULL is cast to uniqueidentifier so the placeholder column has the same
                     // type as PLI.PriceListGUID has in editions that join the price list. An
                     // uncast NULL would give the column a different type in the view.
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSE:
+                case OpusBuild.Default:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusFI:
+                case OpusBuild.Internal:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.OpusNOInsurerSESoft:
+                case OpusBuild.Norway:
                     insuranceTable = "InsuranceRatesNo";
                     // Every column string starts with a comma because it is appended directly
                     // after "Select RecordTextView.*". A string without the leading comma would
@@ -57,31 +57,31 @@ namespace OPUS.DataAccess
                     // columns are given their own aliases.
                     insuranceColumns += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.OpusPlusNOInsurer:
+                case OpusBuild.InternalNorway:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem ,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSEInsurerSESoft:
+                case OpusBuild.Sweden:
                     insuranceTable = "InsuranceRatesSe";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
-                case OpusBuild.OpusPlusSE:
+                case OpusBuild.InternalSweden:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSwedenInsurerSESoft:
+                case OpusBuild.Denmark:
                     insuranceTable = "InsuranceRatesDk";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.OpusFinlandInsurerSESoft:
+                case OpusBuild.Finland:
                     //OpusBuildLicence 32 = Finlands licence nr.
                     insuranceTable = "InsuranceRatesFi";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund],InsuranceRates.[HygRefund] \n";
                     break;
-                case OpusBuild.OpusIceInsurerSESoft:
+                case OpusBuild.Iceland:
                     insuranceTable = "InsuranceRatesIs";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , \n";
                     insuranceColumns += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.PlusAll:
+                case OpusBuild.General:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
                 default:
@@ -155,17 +155,17 @@ namespace OPUS.DataAccess
             string leftjoinNoInsurance = "";
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.OpusNo:
+                case OpusBuild.None:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSE:
+                case OpusBuild.Default:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusFI:
+                case OpusBuild.Internal:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.OpusNOInsurerSESoft:
+                case OpusBuild.Norway:
                     insuranceTable = "InsuranceRatesNo";
                     insuranceColumns = " ,PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem";
                     insuranceColumns += ",InsuranceCode,InsuranceName,  \n";
@@ -173,33 +173,33 @@ namespace OPUS.DataAccess
                     insuranceColumns += " InsuranceRates.[RateHigh] as insRateHigh, \n";
                     insuranceColumns += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.OpusPlusNOInsurer:
+                case OpusBuild.InternalNorway:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem ,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSEInsurerSESoft:
+                case OpusBuild.Sweden:
                     insuranceTable = "InsuranceRatesSe";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
-                case OpusBuild.OpusPlusSE:
+                case OpusBuild.InternalSweden:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSwedenInsurerSESoft:
+                case OpusBuild.Denmark:
                     insuranceTable = "InsuranceRatesDk";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.OpusFinlandInsurerSESoft:
+                case OpusBuild.Finland:
                     //OpusBuildLicence 32 = Finlands licence nr.
                     insuranceTable = "InsuranceRatesFi";
                     // VeteranRefund is new in this range. InsuranceRatesFi must already have this
                     // column when the view is created, or CREATE VIEW fails.
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund],InsuranceRates.[HygRefund],InsuranceRates.[VeteranRefund] \n";
                     break;
-                case OpusBuild.OpusIceInsurerSESoft:
+                case OpusBuild.Iceland:
                     insuranceTable = "InsuranceRatesIs";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , \n";
                     insuranceColumns += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.PlusAll:
+                case OpusBuild.General:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
                 default:
@@ -255,17 +255,17 @@ namespace OPUS.DataAccess
             string leftjoinNoInsurance = "";
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.OpusNo:
+                case OpusBuild.None:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSE:
+                case OpusBuild.Default:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusFI:
+                case OpusBuild.Internal:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
 
-                case OpusBuild.OpusNOInsurerSESoft:
+                case OpusBuild.Norway:
                     insuranceTable = "InsuranceRatesNo";
                     insuranceColumns = " ,PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem";
                     insuranceColumns += ",InsuranceCode,InsuranceName,  \n";
@@ -281,31 +281,31 @@ namespace OPUS.DataAccess
                     insuranceColumns += " InsuranceRates.[repetisjonsprosent], InsuranceRates.[ugyldigKombinasjon], \n";
                     insuranceColumns += " InsuranceRates.[repetisjoner_pa] \n";
                     break;
-                case OpusBuild.OpusPlusNOInsurer:
+                case OpusBuild.InternalNorway:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem ,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSEInsurerSESoft:
+                case OpusBuild.Sweden:
                     insuranceTable = "InsuranceRatesSe";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
-                case OpusBuild.OpusPlusSE:
+                case OpusBuild.InternalSweden:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSwedenInsurerSESoft:
+                case OpusBuild.Denmark:
                     insuranceTable = "InsuranceRatesDk";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.OpusFinlandInsurerSESoft:
+                case OpusBuild.Finland:
                     //OpusBuildLicence 32 = Finlands licence nr.
                     insuranceTable = "InsuranceRatesFi";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund],InsuranceRates.[HygRefund],InsuranceRates.[VeteranRefund] \n";
                     break;
-                case OpusBuild.OpusIceInsurerSESoft:
+                case OpusBuild.Iceland:
                     insuranceTable = "InsuranceRatesIs";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , \n";
                     insuranceColumns += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.PlusAll:
+                case OpusBuild.General:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
                 default:
@@ -362,19 +362,19 @@ namespace OPUS.DataAccess
             string leftjoinNoInsurance = "";
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.OpusNo:
+                case OpusBuild.None:
                     // Without insInsuranceSystem, this placeholder list has two columns. It must
                     // still match, column for column, the list in the joined editions of the same
                     // range.
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSE:
+                case OpusBuild.Default:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusFI:
+                case OpusBuild.Internal:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusNOInsurerSESoft:
+                case OpusBuild.Norway:
                     insuranceTable = "InsuranceRatesNo";
                     insuranceColumns = " ,PLI.PriceListGUID as insPriceListGUID";
                     insuranceColumns += ",InsuranceCode,InsuranceName,  \n";
@@ -382,31 +382,31 @@ namespace OPUS.DataAccess
                     insuranceColumns += " InsuranceRates.[RateHigh] as insRateHigh, \n";
                     insuranceColumns += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.OpusPlusNOInsurer:
+                case OpusBuild.InternalNorway:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID ,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSEInsurerSESoft:
+                case OpusBuild.Sweden:
                     insuranceTable = "InsuranceRatesSe";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
-                case OpusBuild.OpusPlusSE:
+                case OpusBuild.InternalSweden:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSwedenInsurerSESoft:
+                case OpusBuild.Denmark:
                     insuranceTable = "InsuranceRatesDk";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.OpusFinlandInsurerSESoft:
+                case OpusBuild.Finland:
                     //OpusBuildLicence 32 = Finlands licence nr.
                     insuranceTable = "InsuranceRatesFi";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund] \n";
                     break;
-                case OpusBuild.OpusIceInsurerSESoft:
+                case OpusBuild.Iceland:
                     insuranceTable = "InsuranceRatesIs";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , \n";
                     insuranceColumns += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.PlusAll:
+                case OpusBuild.General:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
                     break;
                 default:
@@ -465,16 +465,16 @@ namespace OPUS.DataAccess
             string leftjoinNoInsurance = "";
             switch (DB.CurrentBuild)
             {
-                case OpusBuild.OpusNo:
+                case OpusBuild.None:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem, NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSE:
+                case OpusBuild.Default:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusFI:
+                case OpusBuild.Internal:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusNOInsurerSESoft:
+                case OpusBuild.Norway:
                     insuranceTable = "InsuranceRatesNo";
                     insuranceColumns = " ,PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem";
                     insuranceColumns += ", InsuranceCode,InsuranceName,  \n";
@@ -482,31 +482,31 @@ namespace OPUS.DataAccess
                     insuranceColumns += " InsuranceRates.[RateHigh] as insRateHigh, \n";
                     insuranceColumns += " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.OpusPlusNOInsurer:
+                case OpusBuild.InternalNorway:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem ,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSEInsurerSESoft:
+                case OpusBuild.Sweden:
                     insuranceTable = "InsuranceRatesSe";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2\n";
                     break;
-                case OpusBuild.OpusPlusSE:
+                case OpusBuild.InternalSweden:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
-                case OpusBuild.OpusSwedenInsurerSESoft:
+                case OpusBuild.Denmark:
                     insuranceTable = "InsuranceRatesDk";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[Refund]  \n";
                     break;
-                case OpusBuild.OpusFinlandInsurerSESoft:
+                case OpusBuild.Finland:
                     //OpusBuildLicence 32 = Finlands licence nr.
                     insuranceTable = "InsuranceRatesFi";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund] \n";
                     break;
-                case OpusBuild.OpusIceInsurerSESoft:
+                case OpusBuild.Iceland:
                     insuranceTable = "InsuranceRatesIs";
                     insuranceColumns = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , \n";
                     insuranceColumns += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case OpusBuild.PlusAll:
+                case OpusBuild.General:
                     insuranceColumns = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
                     break;
                 default:

@@ -37,21 +37,21 @@ namespace OPUS.DataAccess
       // insPriceListGUID, insInsuranceSystem and InsuranceCode, all NULL.
       switch (CurrentBuild)
       {
-        case OpusBuild.OpusPt:
+        case OpusBuild.None:
           // The NULL is cast to uniqueidentifier so the column keeps the GUID type that the joined
           // builds return from PLI.PriceListGUID, rather than being untyped.
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem, " + "NULL AS InsuranceCode "
         + "\n";
           break;
-        case OpusBuild.OpusUk:
+        case OpusBuild.Default:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem," + "NULL AS InsuranceCode "
             + "\n";
           break;
-        case OpusBuild.OpusIt:
+        case OpusBuild.Internal:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem," + "NULL AS InsuranceCode "
             + "\n";
           break;
-        case OpusBuild.OpusNo:
+        case OpusBuild.Norway:
           // This name is used as the alias InsuranceRates in the joins below, so the column list
           // here refers to InsuranceRates, not to InsuranceRatesNo.
           joinTable = "InsuranceRatesNo";
@@ -63,39 +63,39 @@ namespace OPUS.DataAccess
             " InsuranceRates.[RateHigh] as insRateHigh, " + "\n" +
             " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 " + "\n";
           break;
-        case OpusBuild.OpusFr:
+        case OpusBuild.InternalNorway:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem " +
                               ",NULL AS InsuranceCode " + "\n";
           break;
-        case OpusBuild.OpusSE:
+        case OpusBuild.Sweden:
           joinTable = "InsuranceRatesSe";
           selectExtraFields = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem," +
             "InsuranceCode,InsuranceName , " +
                               "InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2" + "\n";
           break;
-        case OpusBuild.OpusFun:
+        case OpusBuild.InternalSweden:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem," + "NULL AS InsuranceCode "
             + "\n";
           break;
-        case OpusBuild.OpusDk:
+        case OpusBuild.Denmark:
           joinTable = "InsuranceRatesDk";
           selectExtraFields = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem," +
             "InsuranceCode,InsuranceName , " +
                               "InsuranceRates.[Refund]  " + "\n";
           break;
-        case OpusBuild.OpusFi:
+        case OpusBuild.Finland:
           joinTable = "InsuranceRatesFi";
           selectExtraFields = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem," +
             "InsuranceCode,InsuranceName , " +
                               "InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund],InsuranceRates.[HygRefund] " + "\n";
           break;
-        case OpusBuild.OpusIs:
+        case OpusBuild.Iceland:
           joinTable = "InsuranceRatesIs";
           selectExtraFields = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem," +
             "InsuranceCode,InsuranceName , " + "\n" +
                               " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 " + "\n";
           break;
-        case OpusBuild.All:
+        case OpusBuild.General:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem," + "NULL AS InsuranceCode "
             + "\n";
           break;
@@ -164,19 +164,19 @@ namespace OPUS.DataAccess
       
       switch (CurrentBuild)
       {
-        case OpusBuild.OpusPt:
+        case OpusBuild.None:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem, " + "NULL AS InsuranceCode "
         + "\n";
           break;
-        case OpusBuild.OpusUk:
+        case OpusBuild.Default:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem," + "NULL AS InsuranceCode "
             + "\n";
           break;
-        case OpusBuild.OpusIt:
+        case OpusBuild.Internal:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem," + "NULL AS InsuranceCode "
             + "\n";
           break;
-        case OpusBuild.OpusNo:
+        case OpusBuild.Norway:
           joinTable = "InsuranceRatesNo";
           selectExtraFields =
             " ,PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem, " +
@@ -186,39 +186,39 @@ namespace OPUS.DataAccess
             " InsuranceRates.[RateHigh] as insRateHigh, " + "\n" +
             " InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 " + "\n";
           break;
-        case OpusBuild.OpusFr:
+        case OpusBuild.InternalNorway:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem " +
                               ",NULL AS InsuranceCode " + "\n";
           break;
-        case OpusBuild.OpusSE:
+        case OpusBuild.Sweden:
           joinTable = "InsuranceRatesSe";
           selectExtraFields = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem," +
             "InsuranceCode,InsuranceName , " +
                               "InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2" + "\n";
           break;
-        case OpusBuild.OpusFun:
+        case OpusBuild.InternalSweden:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem," + "NULL AS InsuranceCode "
             + "\n";
           break;
-        case OpusBuild.OpusDk:
+        case OpusBuild.Denmark:
           joinTable = "InsuranceRatesDk";
           selectExtraFields = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem," +
             "InsuranceCode,InsuranceName , " +
                               "InsuranceRates.[Refund]  " + "\n";
           break;
-        case OpusBuild.OpusFi:
+        case OpusBuild.Finland:
           joinTable = "InsuranceRatesFi";
           selectExtraFields = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem," +
             "InsuranceCode,InsuranceName , " +
                               "InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund],InsuranceRates.[HygRefund],InsuranceRates.[VeteranRefund] " + "\n";
           break;
-        case OpusBuild.OpusIs:
+        case OpusBuild.Iceland:
           joinTable = "InsuranceRatesIs";
           selectExtraFields = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem," +
             "InsuranceCode,InsuranceName , " + "\n" +
                               " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, InsuranceRates.[InsuranceType] as InsuranceType2 " + "\n";
           break;
-        case OpusBuild.All:
+        case OpusBuild.General:
           selectExtraFields = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem," + "NULL AS InsuranceCode "
             + "\n";
           break;

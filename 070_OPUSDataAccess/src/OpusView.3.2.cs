@@ -74,19 +74,19 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
         	string moreFields = "";
             switch (this.DB.CurrentBuild)
             {
-                case Main.OpusBuild.U0:
+                case OPUS.Main.OpusBuild.None:
     				// The CAST gives the placeholder a uniqueidentifier type. In the insurance
     				// views this matches the GUID column in the other UNION branch; an untyped
     				// NULL would have no defined type.
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL AS InsuranceCode \n";
                 break;
-                case Main.OpusBuild.U1:
+                case OPUS.Main.OpusBuild.Default:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U2:
+                case OPUS.Main.OpusBuild.Internal:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U4:
+                case OPUS.Main.OpusBuild.Norway:
     				insTableName = "InsuranceRatesNo";
     				insCodeName = " ,PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName," +
     					"  \n";
@@ -103,35 +103,35 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
                 // This label and the other combined-flag label match only when CurrentBuild equals
                 // exactly that combined value. They produce the same NULL columns as the default,
                 // so such a build gets no insurance joins.
-                case Main.OpusBuild.U2 | Main.OpusBuild.U4:
+                case OPUS.Main.OpusBuild.Internal | OPUS.Main.OpusBuild.Norway:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID ,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U8:
+                case OPUS.Main.OpusBuild.Sweden:
     				insTableName = "InsuranceRatesSe";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , " +
     					"InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2" + "\n";
     				break;
-                case Main.OpusBuild.U2 | Main.OpusBuild.U8:
+                case OPUS.Main.OpusBuild.Internal | OPUS.Main.OpusBuild.Sweden:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U16:
+                case OPUS.Main.OpusBuild.Denmark:
     				insTableName = "InsuranceRatesDk";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , " +
     					"InsuranceRates.[Refund]" + "  \n";
     				break;
-                case Main.OpusBuild.U32:
+                case OPUS.Main.OpusBuild.Finland:
     				insTableName = "InsuranceRatesFi";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , " +
     					"InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund]," +
     					"InsuranceRates.[HygRefund],InsuranceRates.[VeteranRefund]" + " \n";
     				break;
-                case Main.OpusBuild.U64:
+                case OPUS.Main.OpusBuild.Iceland:
     				insTableName = "InsuranceRatesIs";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,InsuranceCode,InsuranceName , \n";
     				insCodeName += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, " +
     					"InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case Main.OpusBuild.U32767:
+                case OPUS.Main.OpusBuild.General:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID,NULL AS InsuranceCode \n";
     				break;
                 default:
@@ -174,16 +174,16 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
 			string moreFields2 = "";
             switch (this.DB.CurrentBuild)
             {
-                case Main.OpusBuild.U0:
+                case OPUS.Main.OpusBuild.None:
     			insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem, NULL AS InsuranceCode \n";
                 break;
-                case Main.OpusBuild.U1:
+                case OPUS.Main.OpusBuild.Default:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U2:
+                case OPUS.Main.OpusBuild.Internal:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U4:
+                case OPUS.Main.OpusBuild.Norway:
     				insTableName = "InsuranceRatesNo";
     			insCodeName = " ,PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName," +
     				"  \n";
@@ -200,35 +200,35 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
     			insCodeName += " InsuranceRates.[repetisjonsprosent], InsuranceRates.[ugyldigKombinasjon], \n";
     			insCodeName += " InsuranceRates.[repetisjoner_pa] \n";
                     break;
-                case Main.OpusBuild.U2 | Main.OpusBuild.U4:
+                case OPUS.Main.OpusBuild.Internal | OPUS.Main.OpusBuild.Norway:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem ,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U8:
+                case OPUS.Main.OpusBuild.Sweden:
     				insTableName = "InsuranceRatesSe";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , " +
     					"InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2" + "\n";
     				break;
-                case Main.OpusBuild.U2 | Main.OpusBuild.U8:
+                case OPUS.Main.OpusBuild.Internal | OPUS.Main.OpusBuild.Sweden:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U16:
+                case OPUS.Main.OpusBuild.Denmark:
     				insTableName = "InsuranceRatesDk";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , " +
     					"InsuranceRates.[Refund]" + "  \n";
     				break;
-                case Main.OpusBuild.U32:
+                case OPUS.Main.OpusBuild.Finland:
     				insTableName = "InsuranceRatesFi";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , " +
     					"InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund]," +
     					"InsuranceRates.[HygRefund],InsuranceRates.[VeteranRefund]" + " \n";
     				break;
-                case Main.OpusBuild.U64:
+                case OPUS.Main.OpusBuild.Iceland:
     				insTableName = "InsuranceRatesIs";
     			insCodeName = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , \n";
     			insCodeName += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, " +
     				"InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case Main.OpusBuild.U32767:
+                case OPUS.Main.OpusBuild.General:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
     				break;
                 default:
@@ -286,16 +286,16 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
 			string moreFields2 = "";
             switch (this.DB.CurrentBuild)
             {
-                case Main.OpusBuild.U0:
+                case OPUS.Main.OpusBuild.None:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem, NULL AS InsuranceCode \n";
 	                break;
-                case Main.OpusBuild.U1:
+                case OPUS.Main.OpusBuild.Default:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U2:
+                case OPUS.Main.OpusBuild.Internal:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U4:
+                case OPUS.Main.OpusBuild.Norway:
     				insTableName = "InsuranceRatesNo";
                     insCodeName = " ,PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem, InsuranceCode,InsuranceName, " +
                         " \n";
@@ -309,35 +309,35 @@ _commandLine += "                      dbo.VAT ON dbo.ViewPrices.VAT_ID = dbo.VA
                     insCodeName += " InsuranceRates.[repetisjonsprosent], InsuranceRates.[ugyldigKombinasjon], \n";
                     insCodeName += " InsuranceRates.[repetisjoner_pa] \n";
                     break;
-                case Main.OpusBuild.U2 | Main.OpusBuild.U4:
+                case OPUS.Main.OpusBuild.Internal | OPUS.Main.OpusBuild.Norway:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem ,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U8:
+                case OPUS.Main.OpusBuild.Sweden:
                     insTableName = "InsuranceRatesSe";
                     insCodeName = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , " +
                         "InsuranceRates.[Rate1] as insRate1, InsuranceRates.[Rate2] as insRate2" + "\n";
     				break;
-                case Main.OpusBuild.U2 | Main.OpusBuild.U8:
+                case OPUS.Main.OpusBuild.Internal | OPUS.Main.OpusBuild.Sweden:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
     				break;
-                case Main.OpusBuild.U16:
+                case OPUS.Main.OpusBuild.Denmark:
     				insTableName = "InsuranceRatesDk";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , " +
     					"InsuranceRates.[Refund]" + "  \n";
     				break;
-                case Main.OpusBuild.U32:
+                case OPUS.Main.OpusBuild.Finland:
     				insTableName = "InsuranceRatesFi";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , " +
     					"InsuranceRates.[PercentageRefund],InsuranceRates.[MaxRefund]," +
     					"InsuranceRates.[HygRefund],InsuranceRates.[VeteranRefund]" + " \n";
     				break;
-                case Main.OpusBuild.U64:
+                case OPUS.Main.OpusBuild.Iceland:
     				insTableName = "InsuranceRatesIs";
     				insCodeName = ",PLI.PriceListGUID as insPriceListGUID,PLI.InsuranceSystem as insInsuranceSystem,InsuranceCode,InsuranceName , \n";
     				insCodeName += " InsuranceRates.[Rate1] as insRate1, InsuranceRates.[RateHour] as insRateHour, " +
     					"InsuranceRates.[InsuranceType] as InsuranceType2 \n";
                     break;
-                case Main.OpusBuild.U32767:
+                case OPUS.Main.OpusBuild.General:
     				insCodeName = " ,CAST(NULL as uniqueidentifier )  as insPriceListGUID, NULL as insInsuranceSystem,NULL AS InsuranceCode \n";
     				break;
                 default:

@@ -29,7 +29,7 @@ namespace OPUS.DataAccess
 			// whatever the build.
 			switch (this.DB.CurrentBuild)
 			{
-				case OpusBuild.InternationalE:
+				case OpusBuild.Norway:
 					A093ClasssDate4KlasseDato ="ClassDate as KlasseDato";
 					A094SchoolID4KretsID ="School_ID as KretsID";
 					A096Class4Klasse ="Class AS Klasse";
@@ -39,7 +39,7 @@ namespace OPUS.DataAccess
 					A107HealthGroup4Gruppe ="HealthGroup AS Gruppe";
 					break;
 
-				case OpusBuild.InternationalL:
+				case OpusBuild.InternalNorway:
 					A093ClasssDate4KlasseDato ="ClassDate as KlasseDato";
 					A094SchoolID4KretsID ="School_ID as KretsID";
 					A096Class4Klasse ="Class AS Klasse";
@@ -51,7 +51,7 @@ namespace OPUS.DataAccess
 
 				// This build and the next one read School_ID, Class and HealthGroup from Patient
 				// and leave the date, NSB and NTH columns NULL.
-				case OpusBuild.Murkt:
+				case OpusBuild.Sweden:
 					A093ClasssDate4KlasseDato ="NULL as KlasseDato";
 					A094SchoolID4KretsID ="School_ID as KretsID";
 					A096Class4Klasse ="Class AS Klasse";
@@ -61,7 +61,7 @@ namespace OPUS.DataAccess
 					A107HealthGroup4Gruppe ="HealthGroup AS Gruppe";
 					break;
 
-				case OpusBuild.ApplDem:
+				case OpusBuild.InternalSweden:
 					A093ClasssDate4KlasseDato ="NULL as KlasseDato";
 					A094SchoolID4KretsID ="School_ID as KretsID";
 					A096Class4Klasse ="Class AS Klasse";
@@ -73,7 +73,7 @@ namespace OPUS.DataAccess
 
 				// For this build only HealthGroup is read from Patient; every other
 				// build-dependent column stays NULL.
-				case OpusBuild.FindItDent:
+				case OpusBuild.Denmark:
 				    A093ClasssDate4KlasseDato ="Null as KlasseDato";
 					A094SchoolID4KretsID ="Null as KretsID";
 					A096Class4Klasse ="Null AS Klasse";
