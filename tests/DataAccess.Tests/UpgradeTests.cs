@@ -45,6 +45,23 @@ namespace DataAccess.Tests
         }
 
         [Fact]
+        public void Steps_Of71_FromTheirOnlyBuiltCopies_AreRun()
+        {
+            // Steps that stand only in DM.Updates_7.1, OpusUpdate71, OpusUpdate2.4 and OpusUpdate.20 run;
+            // a step that another file also holds runs once.
+            var track = new Dictionary<short, short> { { 60, 1999 }, { 71, 2172 } };
+
+            List<string> steps = Pending(OpusBuild.Norway, 71, 712172, track);
+
+            Assert.Contains("Update2173", steps);
+            Assert.Contains("Update2256", steps);
+            Assert.Contains("Update2510", steps);
+            Assert.Contains("Update2566", steps);
+            Assert.Single(steps, s => s == "Update2284");
+            Assert.True(steps.IndexOf("Update2255") < steps.IndexOf("Update2256"));
+        }
+
+        [Fact]
         public void Steps_NewerThanTheTrackedVersionOfTheirProgramVersion_RunAgain()
         {
             // A database at 7.1 whose 6.0 steps were tracked only up to 1100 gets the later 6.0
