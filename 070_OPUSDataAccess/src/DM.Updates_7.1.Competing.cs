@@ -1,3 +1,4 @@
+// steps of DM.Updates_7.1 that another file holds: 2160, 2162 build in OpusUpdate.41/.42; the later copies of 2155-2159, 2161 wait in OpusUpdate.41.Waiting
 using System;
 using System.Linq;
 using System.Text;

@@ -1,3 +1,4 @@
+// steps of DM.Updates_7.1 that wait for what stands nowhere: SettingID, Entity.Resource, EntityGroup.PacsPermissions, PermissionType.Economy (numbers that go into the database), Supply.SpecialFunction* with eSpecialFunctionUpdateOption.redundantUpdate
 using System;
 using System.Linq;
 using System.Text;

@@ -1,3 +1,4 @@
+// steps of OpusUpdate.20 that another built file holds (the later copies build); the later copies of 2606-2668 wait in OpusUpdate.47.Waiting
 using System;
 using System.Data;
 using System.Data.SqlClient;

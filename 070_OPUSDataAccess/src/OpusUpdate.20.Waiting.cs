@@ -1,3 +1,4 @@
+// steps of OpusUpdate.20 that wait for what stands nowhere: Supply.SpecialFunction* with eSpecialFunctionUpdateOption.Update
 using System;
 using System.Data;
 using System.Data.SqlClient;

@@ -1,3 +1,4 @@
+// steps of OpusUpdate.23 that another built file holds (the later copies build, also UpdateClassic_226-229); the later copies of 3070, 3081 wait in OpusUpdate.51.Waiting
 using System;
 using System.Collections.Generic;
 using OPUS.Main;

@@ -1,3 +1,4 @@
+// steps of OpusUpdate.23 that wait for what stands nowhere: eSetting, PermissionEntity (numbers that go into the database), Supply.SpecialFunction*, Supply.AdjustAfterUpdateOfFkPriceList, eSpecialFunctionUpdateOption.kAddNonExistingTreatmentRows
 using System;
 using System.Collections.Generic;
 using OPUS.Main;

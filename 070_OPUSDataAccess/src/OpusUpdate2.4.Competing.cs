@@ -1,3 +1,4 @@
+// steps of OpusUpdate2.4 that another built file holds (the later copies build); the later copies of 2483, 2491 wait in OpusUpdate.45.Waiting
 using System.Linq;
 using OPUS.Main;
 using OPUS.BusinessLogic;

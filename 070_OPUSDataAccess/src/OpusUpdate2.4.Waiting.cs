@@ -1,3 +1,4 @@
+// steps of OpusUpdate2.4 that wait for what stands nowhere: Supply.SpecialFunctionUpdateZipcode
 using System.Linq;
 using OPUS.Main;
 using OPUS.BusinessLogic;

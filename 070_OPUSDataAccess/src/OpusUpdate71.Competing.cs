@@ -1,3 +1,4 @@
+// steps of OpusUpdate71 that another built file holds (the later copies build); the later copies of 2285, 2300, 2352 wait in OpusUpdate.44.Waiting
 using System;
 using System.Collections;
 using System.Text;

@@ -1,3 +1,4 @@
+// steps of OpusUpdate71 that wait for what stands nowhere: Setting, Entity.SocialInsuranceCoverage (numbers that go into the database), Supply.SpecialFunction* with eSpecialFunctionUpdateOption.DoUpdate
 using System;
 using System.Collections;
 using System.Text;
