@@ -19,7 +19,7 @@ using OPUS.BusinessLogic.EventArg.OpenWindow;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.BusinessLogic.Search;
 using OPUS.Data.Main;
 using OPUS.Global;

@@ -9,7 +9,7 @@ using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.EventArg;
 using OPUS.BusinessLogic.EventArg.OpenView;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 
 namespace Rallavik.UI.Wpf.UIControllers
 {

@@ -2,7 +2,7 @@ using System;
 using System.Data;
 using System.Windows;
 using System.Windows.Controls;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.Global;
 using OPUS.Data.Main;
 using OPUS.General;

@@ -11,7 +11,7 @@ using Rallavik.UI.Wpf.Base;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.EventArg.OpenView;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.BusinessLogic.Controllers;

@@ -14,7 +14,7 @@ using Remittance			= OPUS.BusinessLogic.Entities.Remittance;
 
 using OPUS.Global;
 
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Exceptions;

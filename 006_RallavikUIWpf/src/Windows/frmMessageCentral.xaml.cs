@@ -10,7 +10,7 @@ using Rallavik.UI.Wpf.Base;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.EventArg;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.BusinessLogic.Controllers;
 using System.Windows.Threading;
 using System.Collections.ObjectModel;

@@ -16,7 +16,7 @@ using OPUS.BusinessLogic.Entities.Eprescription;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.EventArg;
 using OPUS.BusinessLogic.EventArg.OpenView;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.Data.Main;
 

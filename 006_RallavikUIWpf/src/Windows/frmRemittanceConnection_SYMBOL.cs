@@ -1,6 +1,6 @@
 using Rallavik.UI.Wpf.Base;
 using OPUS.BusinessLogic.Enums;
-using OPUS.BusinessLogic.Facade;
+using static OPUS.BusinessLogic.Facade;
 using OPUS.Global;
 using OPUS.Data.Main;
 using Rallavik.UI.Wpf.Properties;
