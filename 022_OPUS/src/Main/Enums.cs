@@ -362,7 +362,10 @@ namespace OPUS.Main
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
         Update = Modify,
         // 007's UpgradeSupport asks for the write right under its Norwegian name.
-        SKRIVE = WRITE
+        SKRIVE = WRITE,
+        // Read by 006's DeviationStatisticsViewModel (exporting deviations): every bit of the short is taken, so the
+        // right to run the export is the execute-type right, Yes (as Execute).
+        Export = Yes
     }
 
     [Serializable]
