@@ -1,4 +1,8 @@
 using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Reflection.Metadata;
+using System.Reflection.PortableExecutable;
 using OPUS.BusinessLogic.EventArg.OpenView;
 using Rallavik.UI.Wpf.Base;
 using Xunit;
@@ -7,6 +11,25 @@ namespace Rallavik.UI.Wpf.Tests
 {
     public class OpenViewSubscriberTests
     {
+        /// <summary>
+        /// Full names of the types Opus.UI.Wpf defines, read from its metadata (loading a WPF type needs WPF).
+        /// </summary>
+        private static HashSet<string> BuiltTypes()
+        {
+            var names = new HashSet<string>();
+            using (var stream = File.OpenRead(typeof(OpenViewSubscriber).Assembly.Location))
+            using (var pe = new PEReader(stream))
+            {
+                MetadataReader reader = pe.GetMetadataReader();
+                foreach (TypeDefinitionHandle handle in reader.TypeDefinitions)
+                {
+                    TypeDefinition type = reader.GetTypeDefinition(handle);
+                    names.Add(reader.GetString(type.Namespace) + "." + reader.GetString(type.Name));
+                }
+            }
+            return names;
+        }
+
         [Fact]
         public void Each_open_view_message_names_its_screen_and_other_messages_pass_through()
         {
@@ -20,6 +43,34 @@ namespace Rallavik.UI.Wpf.Tests
             Assert.Null(OpenViewSubscriber.ViewFor(typeof(OpenJournalEventArgs)));
             Assert.Null(OpenViewSubscriber.ViewFor(typeof(EventArgs)));
             new OpenViewSubscriber().OnMessagePosted(this, EventArgs.Empty);
+        }
+
+        [Fact]
+        public void Each_message_that_opens_a_screen_now_names_screens_the_assembly_builds()
+        {
+            var opens = new Dictionary<Type, string[]>
+            {
+                // windows, shown modal
+                { typeof(OpenActivityAuditEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmActivityAudit" } },
+                { typeof(OpenCustomerEventArgs), new[] { "Rallavik.UI.Wpf.Windows.ActorAdministration.frmCustomer" } },
+                { typeof(OpenPatientCategoryEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPatientCategory" } },
+                { typeof(OpenPatientCategoryStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPatientCategoryStatistics" } },
+                { typeof(OpenSelectHomeAndSectionEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmSelectHomeAndSection" } },
+                { typeof(OpenSmsStatusEventArgs), new[] { "Rallavik.UI.Wpf.View.SmsStatusView" } },
+                // a window with its view model
+                { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
+                // pages, hosted in frmMdiChild
+                { typeof(OpenMessageCentralEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmMessageCentral" } },
+                { typeof(OpenIcelandSjukraEventArgs), new[] { "Rallavik.UI.Wpf.View.IcelandSjukraView" } },
+            };
+            HashSet<string> built = BuiltTypes();
+            Assert.Contains("Rallavik.UI.Wpf.Windows.frmMdiChild", built);
+            foreach (var message in opens)
+            {
+                Assert.Equal(message.Value, OpenViewSubscriber.ViewFor(message.Key));
+                foreach (string name in message.Value)
+                    Assert.True(built.Contains(name), message.Key.Name + " -> " + name + " is not built");
+            }
         }
     }
 }

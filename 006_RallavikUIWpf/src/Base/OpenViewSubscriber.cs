@@ -79,7 +79,14 @@ namespace Rallavik.UI.Wpf.Base
             if (bind != null)
                 bind.Invoke(view, new object[] { e });
             if (types.Length > 1)
-                ((FrameworkElement)view).DataContext = Create(types[1], sender, e);
+            {
+                object viewModel = Create(types[1], sender, e);
+                // The view models close and read their view through View (DeviationStatisticsViewModel, PerioStatisticsViewModel).
+                PropertyInfo viewProperty = types[1].GetProperty("View");
+                if (viewProperty != null && viewProperty.CanWrite && viewProperty.PropertyType.IsAssignableFrom(viewType))
+                    viewProperty.SetValue(viewModel, view, null);
+                ((FrameworkElement)view).DataContext = viewModel;
+            }
 
             Window window = view as Window;
             if (window != null)

@@ -37,7 +37,7 @@ namespace Rallavik.UI.Wpf.ViewModel
 
     #endregion
 
-    public class DeviationStatisticsViewModel : ObservableObject
+    public partial class DeviationStatisticsViewModel : ObservableObject
     {
         private DateFromToYearBaseViewModel dateFromToYear;
         private AllEnterpriseBusinessEmployeeBaseViewModel allEnterpriseBusinessEmployee;
@@ -181,10 +181,6 @@ namespace Rallavik.UI.Wpf.ViewModel
             get { return new RelayCommand(ExecuteCloseTask); }
         }
 
-        public ICommand ExcelTask
-        {
-            get { return new RelayCommand(ExecuteExcelTask); }
-        }
 
         public ICommand ExportTask
         {
@@ -201,10 +197,6 @@ namespace Rallavik.UI.Wpf.ViewModel
             get { return new RelayCommand(ExecuteHistoryTask); }
         }
 
-        public ICommand PrintTask
-        {
-            get { return new RelayCommand(ExecutePrintTask); }
-        }
 
         #endregion
 
@@ -227,31 +219,6 @@ namespace Rallavik.UI.Wpf.ViewModel
             RaisePropertyChanged("Data");
         }
 
-        private void ExecutePrintTask()
-        {
-            // Data has to be filled by a fetch or an export before printing, because its
-            // properties are set here without a null check.
-            Data.FromDate = DateFromToYear.From;
-            Data.ToDate = DateFromToYear.To;
-            Data.SelectedFilter = GetSelectedFilterString();
-
-            ActiveReport rpt;
-            // Tab 0 prints the summed totals, and any other tab prints the per-patient table.
-            if (_selectedTab == 0)
-            {
-                rpt = new rptDeviationStatisticsSums(Data);
-                rpt.PageSettings.Orientation = PageOrientation.Portrait;
-            }
-            else
-            {
-                DataSet individualData = new DataSet();
-                individualData.Tables.Add(GetPatientDataTable());
-                // The end date is shown one day earlier than Data.ToDate, which suggests the
-                // stored end is exclusive. For example, a stored end of 2 March prints as 1 March.
-                rpt = new rptDynamicDataset(individualData, "IndividualData", GetRowStyles(individualData), false, Resources.Deviation_HeaderIndividualData, Resources.Deviation_lblDateIntervall + Data.FromDate.ToShortDateString() + " - " + Data.ToDate.AddDays(-1).ToShortDateString(), Data.SelectedFilter, "", true, true, 10f, 0.4f, false);
-            }
-            PrintUI.PrintReport(rpt, PrintType.PrintPreview);
-        }
 
 
         private List<RowStyle> GetRowStyles(DataSet ds)
@@ -274,26 +241,6 @@ namespace Rallavik.UI.Wpf.ViewModel
             return styles;
         }
 
-        private void ExecuteExcelTask()
-        {
-            SaveFileDialog saveDialog = new SaveFileDialog();
-            saveDialog.FileName = "result";
-            saveDialog.DefaultExt = ".xml";
-            saveDialog.Filter = "Excel XML|*.xml";
-            if (saveDialog.ShowDialog() == DialogResult.OK)
-            {
-                if (_selectedTab == 0)
-                {
-                    // The StreamWriter is made here and handed over, so ExcelHelper is responsible
-                    // for writing to it and closing it.
-                    ExcelHelper.ToExcel(Data.TotalDataTable, saveDialog.FileName, new StreamWriter(saveDialog.FileName));
-                }
-                else
-                {
-                    ExcelHelper.ToExcel(GetPatientDataTable(), saveDialog.FileName, new StreamWriter(saveDialog.FileName));
-                }
-            }
-        }
 
         private DataTable GetPatientDataTable()
         {
@@ -425,7 +372,7 @@ namespace Rallavik.UI.Wpf.ViewModel
                 }
                 var extService = new ExternalServicesController();
                 //Check if service is set, choose way of exporting.
-                if (extService.IsColosseumServiceConfigured())
+                if (extService.IsBralaniaServiceConfigured())
                 {
                     bool exportWebServiceExists = false;
                     try
@@ -455,7 +402,7 @@ namespace Rallavik.UI.Wpf.ViewModel
                     {
                         return;
                     }
-                    DeviationClient deviationClient = extService.GetColosseumDeviationClient();
+                    DeviationClient deviationClient = extService.GetBralaniaDeviationClient();
                     Data.ExportToWebService(exportID, deviationClient);
                     // A count of 0 cannot reach this point, because this branch only runs when
                     // rows is above zero, so the else branch always means exactly one incident.

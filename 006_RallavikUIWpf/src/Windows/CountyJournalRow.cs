@@ -9,10 +9,10 @@ using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.DA;
 using OPUS.Data.Main;
-using OPUS.BusinessLogic.BusinessRules;
-using OPUS.BusinessLogic.Loader;
+//using OPUS.BusinessLogic.BusinessRules;
+//using OPUS.BusinessLogic.Loader;
 using System.Collections.ObjectModel;
-using OPUS.BusinessLogic.BusinessRules.Discount;
+//using OPUS.BusinessLogic.BusinessRules.Discount;
 using System.ComponentModel;
 
 namespace Rallavik.UI.Wpf.Windows

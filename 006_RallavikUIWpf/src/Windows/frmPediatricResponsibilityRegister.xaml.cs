@@ -5,7 +5,7 @@ using System.Windows.Controls;
 using System.Windows.Documents;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.Global;
-using OPUS.History;
+//using OPUS.History; (stands nowhere; nothing in this file uses it)
 using BusinessLogic = OPUS.BusinessLogic;
 
 namespace Rallavik.UI.Wpf.Windows
