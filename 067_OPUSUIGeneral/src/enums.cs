@@ -43,7 +43,10 @@ namespace OPUS.UI.General
 		// The same for the names 039's designers pass.
 		TextBoxType = General, FieldNumeric = General, E_date = General, LöpNummer = General,
 		// The names 053's designers pass; likewise General.
-		CboString = General, GeneralTextFields = General, Region = General, ValidateFieldType = General
+		CboString = General, GeneralTextFields = General, Region = General, ValidateFieldType = General,
+		// The names 007's form designers pass (PurrEnkeltGebyr, frmAbonn ...); likewise General.
+		CurrencyField = General, CHAR = General, Constant = General, RTFText = General, Alphanummeric = General, FDecimal = General,
+		DEFAULT = General
 	}
 
 	/// <summary>

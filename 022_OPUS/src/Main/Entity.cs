@@ -678,6 +678,11 @@ namespace OPUS.Main
         frameRunMain = 663,
         frmPatientCountyJournal = 664,
         MainForm = 665,
+        // The OK/cancel buttons and insurance-office screen entities that 007's form designers tie their controls to
+        // (PurreGebyr, frmTrygdRef); neither the first commit's seed nor 070 registers them: theirs are new.
+        OK = 1401,
+        AVBRYT = 1402,
+        UT001_SREN = 1403,
         // Written from 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the
         // others are entities that 070 does not register; the first commit gives them no value: theirs are new.
         NotDefined = None,
