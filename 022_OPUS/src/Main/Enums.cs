@@ -357,6 +357,9 @@ namespace OPUS.Main
         // Written from 056's frmOPUS SetPermissions (and 032, 018, 055): Edit is the right to modify; Print is a right of its own, an unused bit, new.
         Edit = Modify,
         Print = -32768, // the top bit of the short
+        // 007's FKassen designer ties five panels to Hide; no bit is left and the first commit gives it no value:
+        // it asks no right (NotSet), so the panels stay as the designer made them.
+        Hide = NotSet,
         // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
         New = Create,
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.

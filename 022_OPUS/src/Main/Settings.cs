@@ -368,7 +368,9 @@ namespace OPUS.Main
         ShowEmptyYTInvoices = 75,
         ActivateInsurancePayeeWithSchool = 76,
         DefaultPdf = 77,
-        ShowNoRecallAlert = 78
+        ShowNoRecallAlert = 78,
+        // 007's FKassen keeps its 'print the claim' check box in this record setting; the first commit gives it no value: new.
+        rsFKUtskrift = 901
 
     }
 
