@@ -24,7 +24,7 @@ Partial Friend Class FKassen
 		If tPost(1).Text <> "" Then
 			' The postal code is stored as its first three and last two characters, so "123 45" is
 			' saved as "12345".
-			rs.Fields("tPost").Value = Left(tPost(1).Text, 3) & Right(tPost(1).Text, 2)
+			rs.Fields("tPost").Value = Strings.Left(tPost(1).Text, 3) & Strings.Right(tPost(1).Text, 2)
 		End If
 		rs.Fields("tSted").Value = DataKonv.TilNull(tSted(1).Text, "")
 		If tchkSkattOrg(1).CheckState = 1 Then
@@ -108,7 +108,7 @@ Partial Friend Class FKassen
 		End If
 		If pRem_text(1).Text <> "" Then
 			' Stored text is cut to 50 characters.
-			rs.Fields("pRem_text").Value = Left(pRem_text(1).Text, 50)
+			rs.Fields("pRem_text").Value = Strings.Left(pRem_text(1).Text, 50)
 		End If
 		
 		' The first two entries of cboFHPNo are not case numbers, so only an index above 1 is a
@@ -160,32 +160,6 @@ Partial Friend Class FKassen
 		End Try
 	End Sub
 
-	Private Sub cboFordelning_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboFordelning.SelectedIndexChanged
-		Try
-
-			If Not bLoading And Not bIkkeVisDialog Then
-				OPUS.UI.General.UserMessage.ShowInformation(Me, "Byte av fördelningen. En ny selektering kommer att göras.")
-			End If
-			' Cleared on every division change so a value from the previous division does not
-			' carry into the checks in cmdDebiter_Click.
-			bProtetik65 = False
-			bTimeDebit81 = False
-			If Not bLoading Then
-				TVRDrawDynamic99()
-			End If
-			SSTab.SelectedIndex = 0
-			' Re-running the handler for the checked option reapplies the final-invoice check and
-			' the end date for the new division.
-			Select Case True
-				Case optTVRType(0).Checked
-					optTVRType_CheckedChanged(optTVRType(0), New System.EventArgs())
-				Case optTVRType(1).Checked
-					optTVRType_CheckedChanged(optTVRType(1), New System.EventArgs())
-			End Select
-		Catch ex As Exception
-			ErrMod.VisErr(Me, ex, "FKassen.cboFordelning_SelectedIndexChanged")
-		End Try
-	End Sub
 	
 	Private Sub chkRem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkRem.Click
 		Try
@@ -219,190 +193,8 @@ Partial Friend Class FKassen
 		End Try
 	End Sub
 	
-	Public Sub cmdDebiter_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDebiter.Click
-		Try
-			Dim strQuestion As String
-			Dim intResult As Boolean
-			Dim bFHPErr As Boolean
-			Dim dblDebitBelopp As Double
-			
-			'Debitering
-			If ID = 0 Then
-				'Ny räkning
-				
-				If Not optTVRType(0).Checked And Not optTVRType(1).Checked Then
-					'UPGRADE_WARNING: Couldn't resolve default property of object cboFordelning.ItemData(cboFordelning.ListIndex). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-					Dim frm As New frmTVR(Me) With {.intFordelning = GetFordelning()}
-					' The dialog is expected to choose part or final invoice; if neither is
-					' checked afterwards, nothing is saved.
-					frm.ShowDialog()
-					If Not optTVRType(0).Checked And Not optTVRType(1).Checked Then
-						OPUS.UI.General.UserMessage.ShowInformation(Me, "Du måste välja delräkning eller sluträkning")
-						Exit Sub
-					End If
-				End If
-				
-				'Giltig Protetik Debitering över 65
-				If VB6.GetItemData(cboFordelning, cboFordelning.SelectedIndex) = 6 Then 'Protetik
-					If bProtetik65 Then 'Person över 65
-						' -1 means nothing selected; entries 0 and 1 are not case numbers.
-						If cboFHPNo.SelectedIndex = 1 Or cboFHPNo.SelectedIndex = 0 Or cboFHPNo.SelectedIndex = -1 Then
-							bFHPErr = True
-							If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Protetik med fördelning Ä måste förhandsprövas. Du har inte valt ett ärendenummer för förhandsprövning. Vill du fortsätta?") = System.Windows.Forms.DialogResult.No Then
-								Exit Sub
-							End If
-						End If
-					End If
-				End If
-				
-				If bTimeDebit81 Then
-					' A count of 2 means the list holds only its two fixed entries, so this
-					' patient has no prior-approval cases at all.
-					If cboFHPNo.Items.Count = 2 Then
-						bFHPErr = True
-						If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Åtgärd 81 måste förhandsprövas. Det finns inga förhandsprövningar på denna patient. Vill du fortsätta?") = System.Windows.Forms.DialogResult.No Then
-							Exit Sub
-						End If
-					Else
-						If cboFHPNo.SelectedIndex = 1 Or cboFHPNo.SelectedIndex = 0 Or cboFHPNo.SelectedIndex = -1 Then
-							bFHPErr = True
-							If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Åtgärd 81 måste förhandsprövas. Du har inte valt ett ärendenummer för förhandsprövning. Vill du fortsätta?") = System.Windows.Forms.DialogResult.No Then
-								Exit Sub
-							End If
-						End If
-					End If
-				End If
-				' bFHPErr keeps the user from getting a second prior-approval question once a
-				' warning has already been answered.
-				If Not bFHPErr Then
-					' A nonzero prosthetics amount with no case chosen asks again; Yes leaves the
-					' form open so a case can be picked, No goes on to save. Unlike the checks
-					' above, index 1 passes here.
-					If Val(FK2(0).Text) Then
-						If cboFHPNo.SelectedIndex = 0 Or cboFHPNo.SelectedIndex = -1 Then
-							If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Är protetiken förhandsprövad? Vid Ja välj i listan för FHP ärendenummer") = System.Windows.Forms.DialogResult.Yes Then
-								Exit Sub
-							End If
-						End If
-					End If
-				End If
-				
-				'UPGRADE_WARNING: Couldn't resolve default property of object chkUtskrift.CheckState. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-				If chkUtskrift.CheckState = 1 Then
-					strQuestion = "Vill du spara och skriva ut Tandvårdsräkning?"
-				Else
-					strQuestion = "Vill du spara Tandvårdsräkning?"
-				End If
-				
-				If Not bIkkeVisDialog Then
-					intResult = (OPUS.UI.General.UserMessage.ShowQuestion(Me, strQuestion) = System.Windows.Forms.DialogResult.Yes)
-				End If
-				
-				If intResult Or bIkkeVisDialog Then
-					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-					' An empty amount becomes 0, which gives ordinary debiting; non-numeric text
-					' makes CDbl throw, the Catch below shows the error and the form stays open.
-					If FK2(4).Text = "" Then
-						dblDebitBelopp = 0
-					Else
-						dblDebitBelopp = CDbl(FK2(4).Text)
-					End If
-					' Option 0 is the part invoice and passes 32001; option 1 is the final invoice
-					' and passes 32000.
-					If optTVRType(0).Checked Then
-						'Kontroll inför debitering av ett tidigare bokfört Summa Fordringar
-						TVRDebitJournal(dblDebitBelopp, 32001)
-					ElseIf optTVRType(1).Checked Then
-						'Debiterar själva tandvårdsräkningen
-						'andring: skicka med dblDebitBelopp. Om det finns ett belopp
-						'använd korrigerad debitering. OM "0" vanlig debitering
-						TVRDebitJournal(dblDebitBelopp, 32000)
-					End If
-				Else '# Kollar knapp vid skriv ut och debitera
-					' Answering No leaves the form open without saving.
-					Exit Sub
-				End If
-				
-			Else
-				'Enstaka Utskrift
-				OPUS.UI.General.UserMessage.ShowError(Me, "Ett fel har uppstått. Endast direktutskrift av tidigare TVR finns tillgänglig.")
-			End If
-			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-			' The form closes after saving and also after the error for an existing invoice.
-			Me.Close()
-		Catch ex As Exception
-			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-			ErrMod.VisErr(Me, ex, "FKassen.cmdDebiter_Click")
-		End Try
-	End Sub
 	
-	Private Sub FKassen_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-		LoadForm()
-	End Sub
 	
-	Public Sub LoadForm()
-		Try
-			Dim bOK As Boolean
-			Dim dblTot As Double
-			
-			
-			' With no patient the load is cancelled; CancelLoad makes the Closing handler skip its
-			' recordset cleanup.
-			If GLBPID <= 0 Then
-				CancelLoad = True
-				OPUS.UI.General.UserMessage.ShowError(Me, LoadResString(404))
-				Me.Hide()
-			Else
-				g_rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-				d_rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-				' An existing invoice is only offered for direct printing; bUnload keeps the form
-				' from being drawn.
-				If ID > 0 Then
-					If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Direktutskrift av tandvårdsräkningen?") = System.Windows.Forms.DialogResult.Yes Then
-						PrintTVR99(GLBPID, ID, RID, 0)
-					End If		
-					bUnload = True
-				Else
-					FormatMSDate(cboStart)
-					FormatMSDate(cboEnd)
-					
-					' If the journal total cannot be built, loading stops before the division list
-					' is filled.
-					bOK = Svensk.TVRHelpSumJTOT(dblTot, GLBPID, pubCID, "", "", "", "U", 0, 0)
-					If bOK = False Then
-						bUnload = True
-						Exit Sub
-					End If
-					
-					Svensk.FillcboSVDivision(cboFordelning, False, 1)
-					' bLoading makes the change handler skip its message and TVRDrawDynamic99, but
-					' it still clears the flags and re-runs the option check.
-					bLoading = True
-					cboFordelning.SelectedIndex = 0
-					bLoading = False
-				End If
-				
-				If Not bUnload Then
-					SSTab.SelectedIndex = 0
-					' The static part is drawn with bLoading set; the dynamic part is drawn with
-					' it cleared.
-					bLoading = True
-					TVRDrawStatic99()
-					bLoading = False
-					TVRDrawDynamic99()
-					' bLoading keeps chkUtskrift_Click from asking to save the preference that is
-					' only being read back here.
-					bLoading = True
-					chkUtskrift.Checked = _recordSettings(OPUS.Main.RecordSettings.rsFKUtskrift).ValueToBool()
-					bLoading = False
-				End If
-			End If
-		Catch ex As Exception
-			ErrMod.VisErr(Me, ex, "FKassen.FKassen_Load")
-			' An error during loading also marks the form as not to be drawn.
-			bUnload = True
-		End Try
-	End Sub
 	
 	Private Sub FKassen_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 		If CancelLoad Then Exit Sub

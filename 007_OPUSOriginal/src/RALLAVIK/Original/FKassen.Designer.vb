@@ -1,7 +1,7 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Class FKassen
-	Inherits RALLAVIK.UI.General.frmBase
+	Inherits OPUS.UI.General.frmBase
 #Region "Windows Form Designer generated code "
 	Private Sub InitializeComponentPart7()
 		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FKassen))
