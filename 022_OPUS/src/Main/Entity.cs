@@ -683,6 +683,18 @@ namespace OPUS.Main
         OK = 1401,
         AVBRYT = 1402,
         UT001_SREN = 1403,
+        // The invoice and payment entities that 007's payment screen (InngGiro2) asks the permissions for; the first
+        // commit gives them no value: theirs are new.
+        ExportInvoice = 1404,
+        AdministerInvoice = 1405,
+        Fakturaer_Åpne_Regninger = 1406,
+        Receipt = 1407,
+        ExportInvoiceToExcel = 1408,
+        InvoiceExternal = 1409,
+        ViewDeletedOrInactiveObject = 1410,
+        ViewInvoices = 1411,
+        ViewPastTreatment = 1412,
+        Økonomi_Fakturering_Fakturaer_Rollbacks = 1413,
         // Written from 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the
         // others are entities that 070 does not register; the first commit gives them no value: theirs are new.
         NotDefined = None,

@@ -154,7 +154,9 @@ namespace OPUS.Main
         // (language code 4 in UpgradeSupport.OpusLang) has no value in the first commit: new bit.
         Sverige = Sweden,
         opCOUNTRY_DK = Denmark,
-        Holland = 0x2000000
+        Holland = 0x2000000,
+        // 007's InngGiro2 reads Norway under this name.
+        NO_Norway = Norway
     }
 
     [Serializable]
@@ -224,7 +226,12 @@ namespace OPUS.Main
         ConnectOpus = 128,
         Practica = 32,
         // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
-        OrdinationDoctor = 64
+        OrdinationDoctor = 64,
+        // Minor types that 007's forms (InngGiro2, Kostnadsoverslag) ask for; no value in the first commit: new bits.
+        Kredittinformasjon = 256,
+        RomeService = 512,
+        CareSystemAdmin = 1024,
+        Tandlakarnas = 2048
     }
 
     [Serializable]
@@ -360,6 +367,18 @@ namespace OPUS.Main
         // 007's FKassen designer ties five panels to Hide; no bit is left and the first commit gives it no value:
         // it asks no right (NotSet), so the panels stay as the designer made them.
         Hide = NotSet,
+        // The rights 007's payment screen (InngGiro2) asks for under other names: the Norwegian Lese/Endre/Administrere
+        // are Read/Modify/Admin; ReadAccess, Owner, GrantedAll, RootAccess and ListAndPreview are Read, Own, All,
+        // FullControl and View; SpecialAccess is the single right of an execute-type entity, Yes (as Execute).
+        Lese = Read,
+        Endre = Modify,
+        Administrere = Admin,
+        ReadAccess = Read,
+        Owner = Own,
+        GrantedAll = All,
+        RootAccess = FullControl,
+        ListAndPreview = View,
+        SpecialAccess = Yes,
         // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
         New = Create,
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.

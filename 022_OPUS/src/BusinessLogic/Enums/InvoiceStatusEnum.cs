@@ -11,6 +11,10 @@ namespace OPUS.BusinessLogic.Enums
         SENT_TO_INKASSO = 5,
         INVOICE_NOT_HANDLED_IN_OPUS = 6,
         EXPORT_AT_SPECIFIC_DATE = 7,
-        ALL = 8
+        ALL = 8,
+        // Written from 007's InngGiro2 (the export checks): no value in the first commit: new.
+        InvalidStatus = 9,
+        MultipleStatus = 10,
+        Registered = 11
     }
 }
