@@ -17,75 +17,7 @@ Partial Friend Class InngGiro2
 	Friend WithEvents tabStatus5 As System.Windows.Forms.TabPage
 	Friend WithEvents tabStatus0 As System.Windows.Forms.TabPage
 
-	Private Function GetSelectedInvoices() As List(Of OPUS.BusinessLogic.Structs.InvoiceData)
-		Dim i As Short
-		Dim InvoiceDatas As New List(Of OPUS.BusinessLogic.Structs.InvoiceData)
-		Dim InvoiceIDListSmarInvoiceCheck As New List(Of Integer)
-		For i = 0 To DV.Rows.Count - 1
-			' A gray row background is how selection is marked here. ElderixSelectGridRows sets the
-			' same color, so both must change together.
-			If DV.Rows(i).DefaultCellStyle.BackColor = System.Drawing.Color.Gray Then
-				' Column 11 holds the invoice id. Rows with an empty id are skipped.
-				If DV.Item(11, i).Value.ToString <> "" Then
-					InvoiceIDListSmarInvoiceCheck.Add(DV.Item(11, i).Value)
-				End If
-			End If
-		Next i
-		Dim DS As DataSet = InvoiceExport.GetInvoiceRowsOnInvoiceIDs(InvoiceIDListSmarInvoiceCheck)
-        Dim Feil As Boolean = False
-        Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
-		For Each R As DataRow In DS.Tables(0).Rows
-			If CheckValidInvoiceData(R, Feil, format) Then
-				InvoiceDatas.Add(New OPUS.BusinessLogic.Structs.InvoiceData(CInt(R.Item("ID")), CInt(R.Item("RID")), CInt(R.Item("PID")), CInt(R.Item("PurreStatus"))))
-			End If
-		Next
-		Return InvoiceDatas
-	End Function
 	
-	Private Sub mExportWithRules_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            ' Business ids follow the active license; with no license the list is empty.
-            Dim businessIdList As List(Of Integer) = GetBlidsAccordingToLicenseProfile()
-            Dim status As OPUS.BusinessLogic.Enums.InvoiceStatusEnum = GetStatusSetting()
-            ' InvalidStatus means neither export license is active, or no export status is set.
-            If status = OPUS.BusinessLogic.Enums.InvoiceStatusEnum.InvalidStatus Then
-                UserMessage.ShowWarning(Me, LoadResString("strWarningNoExportStatusSet"))
-                Exit Sub
-            End If
-            Dim invoiceIdList As New List(Of Integer)
-            Dim feil As Object = False
-            Dim invoices As New List(Of OPUS.BusinessLogic.Structs.InvoiceData)
-            Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
-            Dim dataset As DataSet = InvoiceExport.GetInvoiceRowsByStatus(businessIdList, status)
-            For Each row As DataRow In dataset.Tables(0).Rows
-                If CheckValidInvoiceData(row, feil, format) Then
-                    invoiceIdList.Add(CInt(row.Item("ID")))
-                    Dim invoiceData As OPUS.BusinessLogic.Structs.InvoiceData
-                    ' Only invoiceId is filled in. The OCR check and the OCR creation see nothing
-                    ' else of these invoices.
-                    invoiceData.invoiceId = CInt(row.Item("ID"))
-                    invoices.Add(invoiceData)
-                End If
-            Next
-            If Not CanExportInvoices(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID, invoices) Then
-                Exit Sub
-            End If
-            AddOcrWhenMissing(invoices)
-            Dim frmExportedHistory As New frmExportedInvoiceHistory(invoiceIdList, OPUS.BusinessLogic.Enums.InvoiceStatusEnum.InvalidStatus)
-            ' When nothing is left to export, the grid is not reloaded.
-            If frmExportedHistory.InvoicesToExport > 0 Then
-                frmExportedHistory.ShowDialog()
-            Else
-                UserMessage.ShowWarning(Me, LoadResString("strWarningNoRowsToExportForStatus"))
-                Exit Sub
-            End If
-            ' The grid is reloaded so exported invoices show their new state.
-            HentData()
-
-        Catch ex As Exception
-            Me.HandleError(ex)
-        End Try
-	End Sub
 
     Private Function GetStatusSetting() As OPUS.BusinessLogic.Enums.InvoiceStatusEnum
         Dim status As OPUS.BusinessLogic.Enums.InvoiceStatusEnum
@@ -100,75 +32,9 @@ Partial Friend Class InngGiro2
         Return status
     End Function
 
-    Private Function GetBlidsAccordingToLicenseProfile() As List(Of Integer)
-        Dim businessIdList As New List(Of Integer)
-        If GlbExportInvoicePerOrganisationLicense Then
-            businessIdList = InvoiceExport.GetExportingBlids(pubEID)
-            ' The warning does not stop the caller, which goes on with an empty id list.
-            If businessIdList.Count < 1 Then
-                UserMessage.ShowWarning(Me, LoadResString("strWarningNoActiveOrganisation"))
-            End If
-        ElseIf GlbExportInvoicePerBusinessLicense Then
-            businessIdList.Add(pubCID)
-        End If
-        Return businessIdList
-     End Function
 
     ' Åpner et vindu av klassen "frmExportedInvoiceHistory". Tar med seg en liste av fakturaID.
-    Private Sub mExportSelected_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Try
-            Dim activeHandler = OPUS.Global.OpusGlobal.Instance().ActiveBusinessHandler
-            Dim invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData) = GetSelectedInvoices()
-            If invoices.Count = 0 Then
-                Exit Sub
-            End If
-            If ContainsIllegalStatus(invoices) Then Exit Sub
-            Dim status As OPUS.BusinessLogic.Enums.InvoiceStatusEnum = GetBatchStatusFrom(invoices)
-            Dim invoiceIds As List(Of Integer) = GetInvoiceIdsFrom(invoices)
-            If Not ValidateExportData(invoices) Then Exit Sub
-            ' The export check runs before OCR references are created, so nothing is written when
-            ' export is refused.
-            If Not CanExportInvoices(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID, invoices) Then
-                Exit Sub
-            End If
-            AddOcrWhenMissing(invoices)
-            Dim setting As DataTable = GetEnterpriseOrBusinessSettings()
-            ' Fees are rolled back only when the export format in the settings is the collection
-            ' agency format. Either the stored setting or the user's answer must allow it.
-            If CredicareExportActive(setting) Then
-                If CredicareRollbackActive(invoices, setting) Then
-                    RollbackFeesForCredicare(invoices)
-                End If
-            End If
-            Dim frmExportedHistory As New frmExportedInvoiceHistory(invoiceIds, status)
-            frmExportedHistory.ShowDialog()
-            HentData()
-        Catch ex As Exception
-            Me.HandleError(ex)
-        End Try
-    End Sub
 
-    Private Function ValidateExportData(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As Boolean
-        Dim invoiceErrorCheckList = New List(Of Integer)
-        Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
-        For Each Invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
-            Dim pid As Integer = Invoice.pid
-            ' Each patient id is validated once. For example, three invoices for pid 7 and one for
-            ' pid 9 give two validation calls. The first failure shows its text and stops the
-            ' whole export.
-            If invoiceErrorCheckList.Contains(pid) Then Continue For
-            Dim errorText As String = ""
-            ' This uses the _opusGlobal field, not OpusGlobal.Instance(), so the field must be set
-            ' before an export runs.
-            If Not modFaktura.ValidateInvoiceData(pid, format, _opusGlobal.ActiveBusiness.ActorID, errorText) Then
-                UserMessage.ShowWarning(errorText)
-                Return False
-            Else
-                invoiceErrorCheckList.Add(pid)
-            End If
-        Next
-        Return True
-    End Function
 
     Private Function GetStatusSettingFor(ByVal blid As Integer) As OPUS.BusinessLogic.Enums.InvoiceStatusEnum
         Dim status As OPUS.BusinessLogic.Enums.InvoiceStatusEnum
@@ -253,50 +119,8 @@ Partial Friend Class InngGiro2
         Next
     End Sub
 
-    Private Sub tabPaymentStatus_SelectedIndexChanged(sender As Object, e As EventArgs)
-        ' The grid is a single control moved between tabs; adding it to the new tab's controls
-        ' takes it off the old tab. The grid is then reloaded for that tab's status.
-        If Not tabPaymentStatus.SelectedTab.Contains(DV) Then
-            tabPaymentStatus.SelectedTab.Controls.Add(DV)
-            HentData()
-        End If
-    End Sub
 
-    Private Sub ActiveOrganisationOpt_CheckedChanged(sender As Object, e As EventArgs)
-        ' sender is late-bound here, so it must expose Checked.
-        If sender.Checked Then
-            BetAvtPB.Enabled = False
-            ' Super users keep these two buttons enabled.
-            If Not MainOpus.GlbSuperBin Then
-                TapPB.Enabled = False
-                PurringPB.Enabled = False
-            End If
-            If GlbExportInvoicePerOrganisationLicense Then
-                ' Export needs change access on a connected enterprise, or administer access.
-                If (OPUS.Global.OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Endre) And OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser) Or OPUS.Global.OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Administrere) Then
-                    cmdExport.Enabled = True
-                Else
-                    cmdExport.Enabled = False
-                End If
-                Me.ApplyPermissions()
-            End If
-            ' Loaded keeps this from reloading the grid while the form is still being set up.
-            If Loaded Then HentData()
-        End If
-        ' This runs last and on both checked and unchecked, so it can turn off the export button
-        ' enabled above.
-        DisableSveaFinansExport()
-    End Sub
 
-    Private Function GetBusinessInActiveOrganisation() As String
-        Dim businessIDList As List(Of Integer) = InvoiceExport.GetExportingBlids(pubEID)
-        If businessIDList.Count < 1 Then
-            ' The -1 keeps the returned list from being empty.
-            businessIDList.Add(-1)
-            UserMessage.ShowWarning(Me, ProjectResources.strWarningNoActiveOrganisation)
-        End If
-        Return businessIDList.ToStringArray
-    End Function
 
     Private Sub InngGiro2_KeyDown(sender As Object, e As KeyEventArgs)
         If e.KeyCode = Keys.F1 Then
@@ -320,43 +144,9 @@ Partial Friend Class InngGiro2
     End Function
 
 
-    Private Sub RollbackFeesForCredicare(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
-        For Each Invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
-            If InvoiceExport.HasInvoiceRemainderFee(Invoice.invoiceId) Then
-                CreditReminderFee(Invoice.invoiceId)
-            End If
-        Next
-    End Sub
 
-    Private Sub CreditReminderFee(invoiceID As Integer)
-        Dim creditJournalId As Integer = InvoiceExport.GtalsaNixIDForRollbackFees(invoiceID)
-        ' A journal id of -1 means there is nothing to credit for this invoice.
-        If creditJournalId <> -1 Then
-            JOURNAL1.CreditFeesForCredicare(creditJournalId)
-        End If
-    End Sub
 
-    Private Function ListInvoicesWithReminderFees(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As String
-        Dim invoiceNumbers As New List(Of String)()
-        For Each invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
-            If InvoiceExport.HasInvoiceRemainderFee(invoice.invoiceId) Then
-                invoiceNumbers.Add(GetInvoiceNrFromDataRow(InvoiceExport.GetInvoiceRowFromID(invoice.invoiceId)))
-            End If
-        Next
-        ' Invoice numbers are joined by commas. This is an empty string when no invoice has a
-        ' reminder fee.
-        Return String.Join(",", invoiceNumbers)
-    End Function
 
-    Private Function ReminderQuestion(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As Boolean
-        Dim answer As Boolean = True
-        Dim invoicesWithFeesToRollback As String = ListInvoicesWithReminderFees(invoices)
-        ' With no fees to roll back the user is not asked, and the answer stays True.
-        If invoicesWithFeesToRollback <> "" Then
-            answer = (UserMessage.ShowQuestion(Me, String.Format(ProjectResources.FAKTKVIT_CredicareDoubleFees, invoicesWithFeesToRollback)) = Windows.Forms.DialogResult.Yes)
-        End If
-        Return answer
-    End Function
 
     Private Function GetInvoiceNrFromDataRow(row As DataRow) As String
         Dim invNo As String = ""
@@ -394,92 +184,14 @@ Partial Friend Class InngGiro2
         Return RollbackFees
     End Function
 
-    Private Function CredicareRollbackActive(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData), settings As DataTable) As Boolean
-        ' A stored rollback setting applies without asking. Otherwise the user decides.
-        If IsRollbackForFeesSet(settings) Then
-            Return True
-        End If
-        Return ReminderQuestion(invoices)
-    End Function
 
-    Private Sub ExportInvoices(idList As List(Of Integer))
-        Try
-            Dim exportFile As String = ""
-            ' This always exports in the collection agency format with status Registered. Errors
-            ' are shown to the user and not rethrown.
-            InvoiceExport.ExportInvoices(OPUS.BusinessLogic.Enums.ExportFormatEnum.Credicare, "", OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID, OPUS.BusinessLogic.Enums.InvoiceStatusEnum.Registered, idList, exportFile)
-            UserMessage.ShowInformation(String.Format(ProjectResources.FAKTKVIT_HasExported, idList.Count.ToString))
-        Catch ex As Exception
-            UserMessage.ShowError(ex.Message)
-        End Try
-    End Sub
 	
     
-    Private Sub DisableSveaFinansExport()
-        ' This only ever disables the export button and never re-enables it.
-        If GlbExportInvoicePerBusinessLicense OrElse GlbExportInvoicePerOrganisationLicense Then
-            Dim opusInstance As OPUS.Global.OpusGlobal = OPUS.Global.OpusGlobal.Instance()
-            If (opusInstance.Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Endre) AndAlso OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser) OrElse opusInstance.Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Administrere) Then
-                Dim controller As Object = New OPUS.BusinessLogic.Controllers.SveaFinansController()
-                Dim sveaFinansExport As Boolean
-                ' The second argument is True under a business license and False under an
-                ' organisation license.
-                If GlbExportInvoicePerBusinessLicense Then
-                    sveaFinansExport = controller.IsSveaFinansExportEnabled(opusInstance.ActiveBusiness.ActorID, True)
-                ElseIf GlbExportInvoicePerOrganisationLicense Then
-                    sveaFinansExport = controller.IsSveaFinansExportEnabled(opusInstance.ActiveBusiness.ActorID, False)
-                End If
-                If sveaFinansExport Then
-                    cmdExport.Enabled = False
-                End If
-            End If
-        End If
-    End Sub
 
-    Private Sub Form_Shown(sender As Object, e As EventArgs)
-        ' This runs after load, so it overrides any enabling done while the form was set up.
-        DisableSveaFinansExport()
-        Elderix()
-    End Sub
 
-    Private Function CanExportInvoices(businessId As Integer, invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
-        Dim invoicesMissingOcr = GetInvoicesMissingOcr(invoices)
-        ' Settings are read only when some invoice lacks an OCR reference, and they must then
-        ' contain a row.
-        If invoicesMissingOcr.Count <> 0 Then
-            Dim setting As DataTable = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetBusinessSettings(businessId)
-            If Not IsOcrSettingEnabled(CInt(setting.Rows(0).Item("ExportFileType")), businessId) Then
-                Return False
-            End If
-        End If
-        Return True
-    End Function
 
-    Private Sub AddOcrWhenMissing(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
-        ' Nothing is created when OCR is off for the active business.
-        If Not IsOcrEnabled(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID) Then
-            Return
-        End If
-        Dim invoicesMissingOcr = GetInvoicesMissingOcr(invoices)
-        For Each invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoicesMissingOcr
-            CreateOCR(invoice.invoiceId)
-        Next
-    End Sub
 
-    Private Function GetInvoiceExportFormat() As OPUS.BusinessLogic.Enums.ExportFormatEnum
-        ' Only the first settings row is used; an empty table throws here.
-        Return GetEnterpriseOrBusinessSettings.Rows(0).Item("ExportFileType")
-    End Function
 
-    Private Function GetEnterpriseOrBusinessSettings() As DataTable
-        ' Read access to the rollback entity selects the enterprise settings over the active
-        ' business's settings.
-        If OPUS.Global.OpusGlobal.Instance().App.Permission.HasAccess(OPUS.Main.Entity.Økonomi_Fakturering_Fakturaer_Rollbacks, OPUS.Main.Permission.Lese) Then
-            Return InvoiceExport.GetEnterpriseSettings(pubEID)
-        Else
-            Return InvoiceExport.GetBusinessSettings(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID)
-        End If
-    End Function
 
     Private Sub ElderixSelectGridRows(ids As List(Of Integer))
         Dim currentCellSet As Boolean = False

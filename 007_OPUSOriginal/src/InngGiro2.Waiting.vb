@@ -1,0 +1,2225 @@
+' Left out: members moved unchanged out of InngGiro2.*.vb; they wait for forms that stand nowhere (RegBet, Balanse), for left-out forms (BetAvt: frmFaktKont stands nowhere; RALLAVIK FaktHist; 032's frmExportedInvoiceHistory and ElderixBridge, which 007 cannot reference), for left-out module code (modFaktura's Print*/ValidateInvoiceData, JOURNAL1.pAterforJournal/CreditFeesForCredicare, UpgradeSupport.PasVelg, InvoiceExport, My.Resources frmAutoRead_KIDID) and for what stands nowhere (ExcelHelper, CheckValidInvoiceData, ContainsIllegalStatus, GetInvoicesMissingOcr, IsOcrEnabled, CreateOCR, MenuAction, ActiveBusiness, InvoiceExportController's batch members, SveaFinansController left out in 022).
+Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
+
+Partial Class InngGiro2
+    Public Sub OpenExportedInvoiceHistory()
+        Dim newExportedInvoiceHistoryForm As New OPUS.UI.Main.frmExportedInvoiceHistory()
+        newExportedInvoiceHistoryForm.ShowDialog()
+        ' Reload after the dialog closes so changes made to exports show in the list.
+        Me.HentData()
+    End Sub
+
+    Private Sub IniDV()
+        With DV
+            .ReadOnly = True
+            .Rows.Clear()
+            .SelectionMode = DataGridViewSelectionMode.CellSelect
+            .RowHeadersVisible = True
+            .RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.DisableResizing
+            .AllowUserToResizeRows = False
+
+            .ColumnHeadersVisible = True
+            .ColumnHeadersHeight = 22
+            .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+            .AllowUserToOrderColumns = False
+            .AllowUserToResizeColumns = True
+            .DefaultCellStyle.WrapMode = DataGridViewTriState.False
+
+            ' Configures fixed indexes 0 to 26, so the grid must already hold at least 27 columns.
+            ' Any index without its own case below falls to Case Else and stays hidden with zero
+            ' width.
+            For k As Integer = 0 To 26
+                With .Columns(k)
+                    .AutoSizeMode = DataGridViewAutoSizeColumnMode.None
+                    .SortMode = DataGridViewColumnSortMode.Programmatic
+
+                    Select Case k
+                        Case 0 'Fakt. No-navn
+                            .Width = 0
+                            .HeaderText = ""
+                            .Visible = False
+                        Case 1
+                            'Nummerering
+                            .Width = VB6.TwipsToPixelsX(500)
+                            .HeaderText = LoadResString(38)
+
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+
+                        Case 2 ' Fakt.-Nr
+                            .Width = VB6.TwipsToPixelsX(850)
+                            .HeaderText = LoadResString(4423)
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                        Case 3 ' Purre-Nr
+                            .Width = VB6.TwipsToPixelsX(750)
+                            .HeaderText = LoadResString(11)
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                        Case 4 ' KID - nummer
+                            ' The reference column shows only when OCR is in use. Its width
+                            ' depends on the language code, and unknown codes get the same width
+                            ' as Danish.
+                            If GlbUseOCR Then
+                                Select Case OpusLang
+                                    Case 1 'norsk
+                                        .Width = VB6.TwipsToPixelsX(2250)
+                                    Case 3 'sv
+                                        .Width = VB6.TwipsToPixelsX(2000)
+                                    Case 4 'dk
+                                        .Width = VB6.TwipsToPixelsX(1500)
+                                    Case Else
+                                        .Width = VB6.TwipsToPixelsX(1500)
+                                End Select
+                            Else
+                                .Width = VB6.TwipsToPixelsX(0)
+                                .Visible = False
+                            End If
+                            If _opusGlobal.App.Country = Main.OpusCountry.Denmark Then
+                                .HeaderText = My.Resources.frmAutoRead_KIDID
+                            Else
+                                .HeaderText = LoadResString(5173)
+                            End If
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                        Case 5 ' Navn
+                            .HeaderText = LoadResString(29)
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                            ' This column takes whatever width the fixed-width visible columns
+                            ' leave over.
+                            .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+                        Case 7 ' Dato
+                            .Width = VB6.TwipsToPixelsX(1000)
+                            .HeaderText = LoadResString(4424)
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .DefaultCellStyle.Format = "d"
+
+                        Case 8 'Betalt
+                            .Width = VB6.TwipsToPixelsX(1000)
+                            .HeaderText = LoadResString(4425)
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .DefaultCellStyle.Format = "n"
+
+                        Case 9 'Purregebyr
+                            .Width = VB6.TwipsToPixelsX(300)
+                            .HeaderText = LoadResString(4426)
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+
+                        Case 12 'Status-forfall
+                            .Width = VB6.TwipsToPixelsX(1000)
+                            .HeaderText = LoadResString(4427)
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .DefaultCellStyle.Format = "d"
+                        Case 13 ' PastDueDate
+                            .HeaderText = LoadResString("FaktBet_PastDueDate") '"Forfall"
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .DefaultCellStyle.Format = "d"
+                            .AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+                        Case 14
+                            .Width = VB6.TwipsToPixelsX(1000)
+                            .HeaderText = LoadResString(41)
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .DefaultCellStyle.Format = "d"
+                        Case 22
+                            .Width = VB6.TwipsToPixelsX(1000)
+                            .HeaderText = LoadResString(4428)
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .DefaultCellStyle.Format = "n"
+                        Case 10
+                            .Width = VB6.TwipsToPixelsX(1000)
+                            .HeaderText = LoadResString("FaktBet_Export")
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .DefaultCellStyle.Format = "n"
+                            .Visible = True
+                        Case 6 'Alternativ
+                            .Width = VB6.TwipsToPixelsX(300)
+                            .HeaderText = "A"
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .DefaultCellStyle.Format = "n"
+                            .Visible = True
+                        ' This column shares its header text with column 10. The export names
+                        ' table columns by header, so it must stay hidden while column 10 is
+                        ' visible, or adding the second column throws a duplicate-name error.
+                        Case 26
+                            .Width = VB6.TwipsToPixelsX(1500)
+                            .HeaderText = LoadResString("FaktBet_Export")
+                            .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                            .DefaultCellStyle.Format = "n"
+                            .Visible = False
+                        Case Else
+                            .Width = 0
+                            .HeaderText = ""
+                            .Visible = False
+                            .AutoSizeMode = DataGridViewAutoSizeColumnMode.None
+                    End Select
+                End With
+            Next k
+
+        End With
+    End Sub
+
+    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Try
+            If GiroRs IsNot Nothing Then
+                ' If ADO cannot tell the count it reports -1, and nothing is printed.
+                If GiroRs.RecordCount > 0 Then  ' - skriv ut liste
+                    ' Applies the grid's current sort to the recordset so the printed overview
+                    ' follows the on-screen order.
+                    GiroRs.Sort = GetSortString()
+                    modFaktura.PrintFakturaOversikt(GiroRs)
+                End If
+            End If
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "InngGiro2.cmdPrint_Click")
+        End Try
+    End Sub
+
+    Public Sub cmdExcel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim xlSet As New System.Data.DataSet()
+        Dim xlCol As System.Data.DataColumn = Nothing
+        Dim dtRow As System.Data.DataRow
+        Dim svFileDlg As SaveFileDialog
+        Try
+
+            ' Only visible columns are exported, each named after its header text. Header texts of
+            ' visible columns must therefore be unique and non-empty.
+            xlSet.Tables.Add("Payment")
+            For Each c As DataGridViewColumn In DV.Columns
+                xlCol = New System.Data.DataColumn(c.Name)
+                xlCol.ColumnName = c.HeaderText
+                If c.Visible Then
+                    xlCol.ColumnName = c.HeaderText
+                    xlSet.Tables("Payment").Columns.Add(xlCol)
+
+                End If
+            Next
+            Dim colMax As Integer
+            colMax = DV.Columns.Count - 1
+            For Each r As DataGridViewRow In DV.Rows
+                dtRow = xlSet.Tables("Payment").Rows.Add()
+                For Each c As DataGridViewColumn In DV.Columns
+                    If c.Visible Then
+                        If r.Cells(c.Name).Value IsNot DBNull.Value Or r.Cells(c.Name).Value IsNot "" Then
+                            ' Rows are matched by header text, which is the column name given to
+                            ' the table above.
+                            dtRow(c.HeaderText) = r.Cells(c.Name).Value
+                        End If
+                    End If
+                Next
+            Next
+            svFileDlg = New SaveFileDialog()
+            svFileDlg.Filter = "Excel XML|*.xml"
+            svFileDlg.FileName = LoadResString("FaktBet_SaveFileName")
+            ' Nothing is written when the user cancels the dialog.
+            If svFileDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                ExcelHelper.ToExcel(xlSet, svFileDlg.FileName, New IO.StreamWriter(svFileDlg.FileName))
+            End If
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "InngGiro2.cmdExcel_Click")
+        End Try
+
+    End Sub
+
+    Private Sub PrintReminders()
+        ' Utskrift av purringer !!!!
+        On Error GoTo Err_
+
+        Dim i As Integer
+        Dim iPurr As Short
+        Dim PurrNr As Short
+        Dim bFirste As Boolean
+        Dim lNo As Integer
+        Dim rs2 As ADODB.Recordset
+        Dim KID As String
+
+        Dim Fo As ADODB.Connection = Nothing
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+        lNo = objReminders.Count
+        ' The one-time bank account check further down runs only for language code 1, and only on
+        ' the first invoice that is due a reminder.
+        If OpusLang = 1 Then
+            bFirste = True
+        Else
+            bFirste = False
+        End If
+
+        For i = 1 To lNo
+            With objReminders.Item(i)
+                ' Entries with an empty invoice name are skipped entirely, with no lookup, no
+                ' print and no count.
+                If .FaktNoName <> "" Then
+                    rs2 = New ADODB.Recordset
+                    rs2.Open("SELECT * FROM Betaling WHERE ID = " & .FaktID, AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+                    If Not rs2.EOF Then
+
+
+                        ' Values reloaded from the database replace what the reminder item held,
+                        ' so CheckReminder judges the stored state.
+                        .FaktNo = rs2.Fields("No").Value
+                        .Status = rs2.Fields("PurreStatus").Value
+                        .NextReminderDate = rs2.Fields("NestePurring").Value
+                        .DueDate = rs2.Fields("Forfall").Value
+                        .InvoiceDate = rs2.Fields("Dato").Value
+                        .ReminderDate1 = rs2.Fields("Purr1Dto").Value
+                        .ReminderDate2 = rs2.Fields("Purr2Dto").Value
+                        .ReminderDate3 = rs2.Fields("Purr3Dto").Value
+
+                        CheckReminder(objReminders.Item(i))
+                        If .Remind Then
+                            bCancel = False
+                            If bFirste Then
+                                bFirste = False
+                                WkrPrint.IniWorker(rs2.Fields("BID").Value, rs2.Fields("RID").Value)
+
+                                If WkrPrint.UtsPG And WkrPrint.UseOCR Then
+                                    ' Separators are stripped before the length check, so
+                                    ' "123-45.67 8" becomes "12345678", 8 digits, and is accepted.
+                                    KID = Replace(WkrPrint.PGkonto, "-", "")
+                                    KID = Replace(KID, ".", "")
+                                    KID = Replace(KID, " ", "")
+                                    Select Case Len(KID)
+                                        Case 7, 8
+                                        Case 0
+                                            ' Answering No here cancels the run. The jump skips
+                                            ' the length check and lands where bCancel stops the
+                                            ' loop.
+                                            If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Postgirokonto är ej angett! Vill du fortsätta?") = System.Windows.Forms.DialogResult.No Then
+                                                bCancel = True
+                                                GoTo LoadNext
+                                            End If
+                                        Case Else
+                                            If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Det angivna postgirokontot är ej 7- eller 8-siffrigt! Vill du fortsätta") = System.Windows.Forms.DialogResult.No Then
+                                                bCancel = True
+                                            End If
+                                    End Select
+                                End If
+
+                            End If
+                        Else
+                            ' Invoices that need no reminder get no fee and no print. They only
+                            ' have their recordset closed.
+                            GoTo AdvFakt
+                        End If 'If .Remind Then
+LoadNext:
+                        If Not bCancel Then
+                            ' The level advances only when the next reminder date is today or
+                            ' already past. Otherwise the status and dates stay as loaded.
+                            If DateDiff(Microsoft.VisualBasic.DateInterval.Day, Now, .NextReminderDate) <= 0 Then
+                                iPurr = DataKonv.IkkeNullTall(.Status) + 1
+                                .Status = iPurr
+                                Select Case iPurr
+                                    Case 1
+                                        .ReminderDate1 = Now
+                                        ' For example, with 14 days between reminders and 7 extra
+                                        ' days, the next date is 21 days from now. A sum above
+                                        ' 32767 overflows CShort and ends in the error handler.
+                                        .NextReminderDate = DateAdd(DateInterval.Day, CShort(objWkr.DgPurr1TilPurr2 + objWkr.DaysReminder), Now)
+                                    Case 2
+                                        .ReminderDate2 = Now
+                                        ' After the second reminder, the next date is the
+                                        ' days-to-collection setting plus 14 days.
+                                        .NextReminderDate = DateAdd(DateInterval.Day, CShort(objWkr.DgTilInkasso + 14), Now)
+                                    Case 3
+                                        .ReminderDate3 = Now
+                                End Select
+                            End If
+
+                            ' The fee is reset for every invoice so that an earlier invoice's fee
+                            ' is never carried over. The value used later is whatever GlbGebyr
+                            ' holds once this block ends.
+                            GlbGebyr = 0
+                            If GlbSpmHverGang Then
+                                PasVelgRS(rs2.Fields("PID").Value)
+                                ' The fee dialog opens only if the patient lookup returned the
+                                ' invoice's own patient. Otherwise an error is shown and the fee
+                                ' stays 0.
+                                If objPasRS.ActorID = rs2.Fields("PID").Value Then
+                                    GlbPurrStreng = objPasRS.Code1 & " " & DataKonv.IkkeNull(objPasRS.PasFNavn) & " " & DataKonv.IkkeNull(objPasRS.PasENavn) & ", " & LoadResString(8606) & " : " & rs2.Fields("No").Value
+                                    PurrEnkeltGebyr.DefInstance.lNavn.Text = GlbPurrStreng
+                                    PurrEnkeltGebyr.DefInstance.FakturaL.Text = LoadResString(1070) & ": " & .ReminderText
+                                    ' The dialog is preset with the standard fee for the first
+                                    ' reminder, the collection fee for the second, and 0 for the
+                                    ' third.
+                                    Select Case iPurr
+                                        Case 3
+                                            PurrEnkeltGebyr.DefInstance.tGebyr.Text = CStr(0)
+                                        Case 2
+                                            PurrEnkeltGebyr.DefInstance.tGebyr.Text = CStr(objWkr.StdInkassoGebyr)
+                                        Case 1
+                                            PurrEnkeltGebyr.DefInstance.tGebyr.Text = CStr(objWkr.StdGebyr)
+                                    End Select
+                                    PurrEnkeltGebyr.DefInstance.ShowDialog()
+                                Else
+                                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                                    OPUS.UI.General.UserMessage.ShowError(LoadResString(4429))
+                                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+                                End If
+
+                            ElseIf GlbBrukPurregebyr Then
+                                Select Case iPurr
+                                    Case 1
+                                        ' Convert.ToInt16 rounds to the nearest whole number, with
+                                        ' halves going to the even neighbour, so 62.5 becomes 62.
+                                        ' Values outside the Int16 range throw and end in the
+                                        ' error handler.
+                                        GlbGebyr = System.Convert.ToInt16(objWkr.StdGebyr)
+                                    Case 2
+                                        GlbGebyr = System.Convert.ToInt16(objWkr.StdInkassoGebyr)
+                                    Case 3
+                                        GlbGebyr = 0
+                                End Select
+                            End If
+                        Else
+                            ' A cancel stops the whole run. Later invoices are not processed, but
+                            ' the summary and save prompt still follow with the count so far.
+                            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                            rs2.Close()
+                            rs2 = Nothing
+                            Exit For
+                        End If
+                        .Gebyr = GlbGebyr
+                        Dim bFakt As Boolean = False
+
+                        ' The invoice counts as not yet invoiced only when NoX is positive and PL
+                        ' is set. In every other case Fakturert is True.
+                        If (DataKonv.IkkeNullTall(rs2.Fields("NoX").Value)) > 0 Then
+                            If rs2.Fields("PL").Value = True Then
+                                bFakt = True
+                            End If
+                        End If
+
+                        ' The same variable is reused for the invoice number taken from grid
+                        ' column 2. GridRow must point at an existing grid row.
+                        KID = DV.Rows(.GridRow).Cells(2).Value.ToString
+
+                        .JournalText = .ReminderText & " - " & LoadResString(4423) & " " & KID
+                        .PID = rs2.Fields("PID").Value
+                        .ID = rs2.Fields("ID").Value
+                        .BID = rs2.Fields("BID").Value
+                        .OCR = DataKonv.IkkeNull(rs2.Fields("OCR").Value)
+                        If bFakt Then
+                            .Fakturert = False
+                        Else
+                            .Fakturert = True
+                        End If
+
+                        ' The fee is added onto the remaining balance, so 500 outstanding plus a
+                        ' fee of 70 gives 570.
+                        If .Gebyr > 0 Then
+                            .RestBel = rs2.Fields("RestBel").Value + .Gebyr
+                        Else
+                            .RestBel = rs2.Fields("RestBel").Value
+                        End If
+
+                        GLBJrOppdatert = 0
+
+                        ' Counts the reminders sent to print. The final summary reports this
+                        ' number.
+                        PurrNr = PurrNr + 1
+
+                        'HENT OG SKRIV UT PURRING
+                        Select Case OpusLang
+                            Case 1
+                                If OPUS.[Global].OpusGlobal.Instance().App.MinorType = Main.MinorApplicationType.Kredittinformasjon Then
+                                    modFaktura.PrintSPurringKI(Fo, objReminders.Item(i))
+                                Else
+                                    modFaktura.PrintSPurring(Fo, objReminders.Item(i))
+                                End If
+                            Case 2
+                                PasVelgRS(.PID)
+                                modFaktura.PrintDFaktura(.FaktID, 7, "", Fo, rs2, 0, False, objReminders.Item(i))
+                            Case 3
+                                PasVelgRS(.PID)
+                                modFaktura.PrintInvoice(.FaktID, modFaktura.EnumInvoiceType.opPurrering, modFaktura.EnumPaymentType.opEnumOther, Fo, 0, objReminders.Item(i))
+                            Case 4
+                                PasVelgRS(.PID)
+                                modFaktura.PrintPurringIs(Fo, objReminders.Item(i))
+                            Case Else
+                                PasVelgRS(.PID)
+                                modFaktura.PrintPurring(Fo, objReminders.Item(i))
+                        End Select
+
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+
+                    Else
+                        ' No payment row was found for this invoice ID. The user is told, and the
+                        ' run continues with the next entry.
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                        OPUS.UI.General.UserMessage.ShowError(Me, LoadResString(4430))
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+                    End If
+' Every entry that was looked up, printed or skipped, closes its recordset here.
+AdvFakt:
+                    rs2.Close()
+                    rs2 = Nothing
+                End If
+            End With
+        Next i
+
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        ' Status, dates and balance are saved only when the user answers Yes. Answering No does
+        ' not save them in this method.
+        If OPUS.UI.General.UserMessage.ShowQuestion(Me, LoadResString(4431) & ": " & CInt(PurrNr) & vbLf & vbLf & LoadResString(4432)) = System.Windows.Forms.DialogResult.Yes Then
+
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+            SaveReminders()
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        End If
+        ' The collection is cleared on both the normal and the error exit, so it must be rebuilt
+        ' before the next run.
+        objReminders = Nothing
+        Exit Sub
+
+' Any runtime error ends the run at once with a warning. The save prompt is never reached on this
+' path.
+Err_:
+        On Error Resume Next
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        objReminders = Nothing
+        OPUS.UI.General.UserMessage.ShowWarning(Me, LoadResString(8602) & " " & LoadResString(8601) & vbCrLf & vbCrLf & CStr(Err.Number) & " " & Err.Description & " PrintReminders")
+    End Sub
+
+    Private Sub TapPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim BetAmountModule As Double
+        Dim blnChargeInvoice As Boolean
+        Dim lngID As Integer
+        Dim blnNoPurre As Boolean
+        Dim lngRow As Integer
+
+        'UPGRADE_WARNING: Dimension of objRegBet has changed and its initialization may have changed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0EF536D0-AD3B-433C-B062-36A74F0F5B6C"'
+        Dim objRegBet As New RegBet
+
+        If DV.CurrentCell Is Nothing Then
+            OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4419))
+            Exit Sub
+        End If
+
+        If IsInvoicePaid() Then
+            Exit Sub
+        End If
+
+        lngRow = DV.CurrentCell.RowIndex
+        ' ADO Find searches forward from the current record, so the search starts from the first
+        ' row to reach IDs on either side of the last position.
+        GiroRs.MoveFirst()
+        lngID = DV.Rows(lngRow).Cells(11).Value
+        GiroRs.Find("ID=" & lngID)
+
+        ' An invoice with NoX above 0 and PL set can't be written off.
+        If IkkeNullTall(GiroRs.Fields("NoX").Value) > 0 Then
+            If GiroRs.Fields("PL").Value = True Then
+                'Continued may only exist one time
+                blnNoPurre = True
+            End If
+        End If
+
+        If blnNoPurre Then
+            OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4453) & vbCrLf & _
+                LoadResString(4454))
+            Exit Sub
+        End If
+
+        Select Case GiroRs.Fields("PurreStatus").Value
+            Case 0
+                blnChargeInvoice = False
+            Case 1
+                blnChargeInvoice = True
+                BetAmountModule = CDbl(objWkr.StdGebyr)
+            Case 2
+                blnChargeInvoice = True
+                BetAmountModule = CDbl(objWkr.StdInkassoGebyr)
+            Case Else
+                blnChargeInvoice = True
+                BetAmountModule = 0
+        End Select
+        ' The loss is only allowed on this path when the fee alone covers the remainder. RestBel
+        ' 70 with a fee of 70 gives 0 and stays chargeable; RestBel 500 gives 430 and clears the
+        ' flag. Status 0 never charges.
+        If blnChargeInvoice And (GiroRs.Fields("RestBel").Value - BetAmountModule) <= 0 Then
+            blnChargeInvoice = True
+        Else
+            blnChargeInvoice = False
+        End If
+
+        ' A row may be written off when column 23 is not the text "True", or when the remaining
+        ' amount is no more than the fee for its reminder status.
+        If DV.Rows(lngRow).Cells(23).Value.ToString <> "True" Or blnChargeInvoice Then
+            objRegBet.RID = DV.Rows(lngRow).Cells(15).Value
+            'Hent ansattaktørid hvis lønnsansatt 
+            If OPUS.Global.OpusGlobal.Instance.App.MinorType = Opus.Main.MinorApplicationType.RomeService AndAlso OPUS.Global.OpusGlobal.Instance.ActiveBusiness.ActorID = 2 Then
+                objRegBet.EmplyoeeActorID = DV.Rows(lngRow).Cells(1).Value
+            End If
+            objRegBet.PID = DV.Rows(lngRow).Cells(16).Value
+            objRegBet.ID = DV.Rows(lngRow).Cells(11).Value
+            objRegBet.sType = "Tap"
+            objRegBet.FaktL.Text = DV.Rows(lngRow).Cells(2).Value
+            objRegBet.Text = LoadResString(4441)
+
+            objRegBet.ShowDialog()
+            'UPGRADE_NOTE: Object objRegBet may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
+            objRegBet = Nothing
+            lngRow = DV.FirstDisplayedScrollingRowIndex
+            HentData()
+
+            If DV.Rows.Count > 0 Then
+                DV.FirstDisplayedScrollingRowIndex = lngRow
+            End If
+        Else
+            OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4442))
+            'Kan ikke tape. Bare kjøp hvor mer enn et purregebyr <> 0, kan tapes!
+            Exit Sub
+        End If
+    End Sub
+
+    Private Sub OpenPaymentPlan()
+        Dim lngRowIndex As Integer
+        Dim strVl As String
+        Dim strAmount As String
+
+        Try
+            Dim objBetAvt As New BetAvt
+            Dim enmTypeOfContact As frmSplitAmount.EnumSplitCategory
+            Dim blnCostumerIsEducation As Boolean
+            Dim intPID As Integer
+
+            ' if no selected row does'nt split amount
+            If DV.CurrentCell Is Nothing Then
+                OPUS.UI.General.UserMessage.ShowWarning(Me, LoadResString(4419))
+                ' "Du må markere en fordring i bildet?")
+                Exit Sub
+            End If
+
+            ' if the invoice amount is zero invoice can not be splitted
+            If IsInvoicePaid() Then
+                Exit Sub
+            End If
+
+            'set the row index
+            lngRowIndex = DV.CurrentCell.RowIndex
+
+            blnCostumerIsEducation = False
+            ' Only language 2 checks the contact type. Contact types 1 and 2 end the routine
+            ' without a message.
+            Select Case OpusLang
+                Case 2
+                    'You can't create a payment agreement for educational contact
+                    intPID = DV.Rows(lngRowIndex).Cells(16).Value
+                    enmTypeOfContact = IsTypeOfContact(intPID)
+                    If enmTypeOfContact = 1 Or enmTypeOfContact = 2 Then
+                        blnCostumerIsEducation = True
+                    End If
+            End Select
+
+            If blnCostumerIsEducation = False Then
+                If DV.Rows(lngRowIndex).Cells(2).Value.ToString <> "" Then
+                    If DV.Rows(lngRowIndex).Cells(3).Value.ToString <> "" Then
+                        ' CInt on non-numeric text in column 3 raises, and the error is reported
+                        ' through the Catch.
+                        If CInt(DV.Rows(lngRowIndex).Cells(3).Value) <= 0 Then
+                            OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(8607))
+                            Exit Sub
+                        Else
+                            strVl = DV.Rows(lngRowIndex).Cells(2).Value.ToString
+                            strAmount = DV.Rows(lngRowIndex).Cells(8).Value.ToString
+                        End If
+                        ' Rows whose column 2 text starts with "B" are refused with a warning.
+                        If Not Strings.Left(DV.Rows(lngRowIndex).Cells(2).Value.ToString, 1) = "B" Then
+
+                            If OPUS.UI.General.UserMessage.ShowWarningQuestion(Me, LoadResString(4416) & " " & strVl & ", " & GetCurrencyString(TypeOfCoin.OpusCurrencyPound) & " " & _
+                                                                                     strAmount & "?") = System.Windows.Forms.DialogResult.Yes Then
+
+                                objBetAvt.ID = DV.Rows(lngRowIndex).Cells(11).Value
+                                ' PubOK is cleared before the dialog so only a success from this
+                                ' dialog triggers the reload, and it is cleared again afterwards.
+                                PubOK = 0
+                                objBetAvt.ShowDialog()
+                                'UPGRADE_NOTE: Object objBetAvt may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
+                                objBetAvt = Nothing
+                                If MainOpus.PubOK Then
+                                    PubOK = 0
+                                    JOURNAL1.GLBJrOppdatert = 0
+                                    lngRowIndex = DV.FirstDisplayedScrollingRowIndex
+                                    HentData()
+
+                                    If DV.Rows.Count > 0 Then
+                                        DV.FirstDisplayedScrollingRowIndex = lngRowIndex
+                                    End If
+                                End If
+                            End If
+                        Else
+                            OPUS.UI.General.UserMessage.ShowWarning(Me, LoadResString(4417))
+                            'Du kan ikke lage betalingsavtaler for fakturaer med følge-faktura i bildet!
+                        End If
+                    Else
+                        OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4418))
+                        'Posten har ” Hele Kr:” og kan derfor ikke deles opp i Pf.
+                    End If
+                Else
+                    OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4418))
+                    'Posten mangler verdi.
+                End If
+            End If
+        Catch ex As Exception
+            VisErr(Me, ex, "InngGiro2.BetAvtPB_Click")
+        End Try
+    End Sub
+
+    Sub mEndreForfall_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim lngID As Integer
+        Dim Rs As ADODB.Recordset, dtmOld As Date
+        Dim dtmNyNestePurring As Date
+        Dim strTekst As String
+
+        strTekst = ""
+        ' The array is rebuilt with upper bound Rows.Count, and only the slot for the clicked row
+        ' is filled. Earlier contents are discarded.
+        ReDim FaktRIDArr(DV.Rows.Count)
+        FaktRIDArr(Row) = DV.Rows(Row).Cells.Item(15).Value
+
+        ' Changes are allowed only when pubCID equals the row's RID in column 15, or equals the
+        ' one fixed value in the condition.
+        If pubCID = CInt(DV.Rows(Row).Cells.Item(15).Value) Or pubCID = 585265 Then
+            dtmForFall = DV.Rows(Row).Cells.Item(12).Value
+            bCancel = False
+            lngID = DV.Rows(Row).Cells.Item(11).Value
+
+            Rs = New ADODB.Recordset
+
+            Rs.Open("SELECT * FROM Betaling WHERE ID = " & lngID, _
+                    AdoCon, _
+                    ADODB.CursorTypeEnum.adOpenStatic, _
+                    ADODB.LockTypeEnum.adLockOptimistic)
+
+            If Not Rs.EOF Then
+                ' Due dates cannot be changed at reminder status 3 or 4; only a warning is shown.
+                If Rs.Fields("PurreStatus").Value = 3 Then
+                    UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus3"))
+                ElseIf Rs.Fields("PurreStatus").Value = 4 Then
+                    UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus4"))
+                Else
+                    ' The dialog returns its result through dtmForFall and bCancel on this form,
+                    ' which are reached through frmInngGiro2. Nothing is saved unless bCancel is
+                    ' still False afterwards.
+                    With Balanse.DefInstance
+                        .frmInngGiro2 = Me
+
+                        .LoadType = 5
+
+                        .dtmDate = dtmForFall
+                        .ShowDialog()
+                    End With
+
+                    If Not bCancel Then
+                        dtmOld = Rs.Fields("Forfall").Value
+
+                        Rs.Fields("Forfall").Value = dtmForFall
+
+                        ' Update NestePurring
+                        If DataKonv.IkkeNullTall(Rs.Fields("PurreStatus").Value) = 0 Then
+
+                            dtmNyNestePurring = DateAdd(Microsoft.VisualBasic.DateInterval.Day, objWkr.DgForfallTilPurr1, CDate(Rs.Fields("Forfall").Value))
+
+                            Rs.Fields("NestePurring").Value = dtmNyNestePurring
+
+                        ElseIf Rs.Fields("PurreStatus").Value = 1 Then
+
+                            dtmNyNestePurring = DateAdd(Microsoft.VisualBasic.DateInterval.Day, _
+                                                        objWkr.DgForfallTilPurr1 + _
+                                                        objWkr.DgPurr1TilPurr2 + _
+                                                        objWkr.DaysReminder, _
+                                                        CDate(Rs.Fields("Forfall").Value))
+
+                            Rs.Fields("NestePurring").Value = dtmNyNestePurring
+
+                        ElseIf Rs.Fields("PurreStatus").Value = 2 Then
+
+                            ' Status 2 adds two fixed 14-day spans around the two configured
+                            ' spans. With 14 and 10 configured, that is Forfall + 14 + 14 + 10 +
+                            ' 14 = Forfall + 52.
+                            dtmNyNestePurring = DateAdd(Microsoft.VisualBasic.DateInterval.Day, _
+                                                         14 + objWkr.DgForfallTilPurr1 + _
+                                                         objWkr.DgPurr1TilPurr2 + _
+                                                         14, _
+                                                         CDate(Rs.Fields("Forfall").Value))
+
+                            Rs.Fields("NestePurring").Value = dtmNyNestePurring
+
+                        End If
+
+                        ' The record is saved before the journal line. The journal text records
+                        ' the old and new due dates.
+                        Rs.Update()
+
+                        strTekst = LoadResString(4446) & " " & LoadResString(3651) & " " & _
+                                   dtmOld & " " & LoadResString(3652) & " " & _
+                                   dtmForFall & " , " & LoadResString(4423) & " " & _
+                                   DV.Rows(Row).Cells(2).Value.ToString
+
+                        NewLineInJournal(Row, lngID, strTekst)
+
+                        ' HentData reloads the grid, so the scroll position is kept and restored.
+                        ' It is restored only when rows exist, because an empty grid cannot take a
+                        ' first displayed row.
+                        Dim scrollLineIndex As Integer = DV.FirstDisplayedScrollingRowIndex
+                        HentData()
+                        If DV.Rows.Count > 0 Then
+                            DV.FirstDisplayedScrollingRowIndex = scrollLineIndex
+                        End If
+
+                    End If
+
+                End If
+
+            End If
+
+            Rs.Close()
+            Rs = Nothing
+
+        Else
+            UserMessage.ShowWarning(Me, LoadResString(4447))
+        End If
+
+    End Sub
+
+    Sub mHistory_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        With FaktHist.DefInstance
+
+            .lngID = DV.Rows(Row).Cells.Item(11).Value
+            .intType = 1
+
+            .ShowDialog()
+
+        End With
+    End Sub
+
+    Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        On Error GoTo ERR_SS_RightClick
+        Dim Rad As Integer, Rad2 As Integer
+
+        ' Row is the row under the last mouse-up, or -1 outside the rows. The menu handlers use it
+        ' later.
+        Row = DV.HitTest(e.X, e.Y).RowIndex
+
+        If e.Button = System.Windows.Forms.MouseButtons.Left Then
+            If DataLoaded Then
+                ' A drag over several cells marks the whole row range in top-to-bottom order. The
+                ' grid selection is then cleared, so only the grey colour keeps the marking.
+                If DV.SelectedCells.Count >= 2 Then
+                    Rad = DV.SelectedCells.Item(0).RowIndex
+                    Rad2 = DV.SelectedCells.Item(DV.SelectedCells.Count - 1).RowIndex
+
+                    If Rad <= Rad2 Then
+                        MerkDVLinjer(Rad, Rad2)
+                    Else
+                        MerkDVLinjer(Rad2, Rad)
+                    End If
+
+                    DV.ClearSelection()
+
+                End If
+            End If
+        End If
+
+        If Row > -1 And e.Button = System.Windows.Forms.MouseButtons.Right Then
+            ' Denne ble nødvendig for å fange MouseUp selv når List for datakilde ikke er satt på en ligne.
+            GLBLong = 0
+
+            Dim lngFaktID As Integer
+            Dim ColBeltID As Integer, ColBID As Integer
+            Dim strTekst As String, strP As String
+            Dim Rs As ADODB.Recordset
+            Dim Status As Integer
+            Dim blnAterfor As Boolean, lngAterfor As Long
+
+            lngFaktID = CInt(DV.Rows(Row).Cells.Item(11).Value.ToString)
+
+            ' The same context menu is reused for every row, so every conditional item is hidden
+            ' first and then shown again only if the clicked invoice qualifies.
+            mInnfriFaktura.Visible = False
+            mInnfriFakturaPurre.Visible = False
+            mEndreRest.Visible = False
+            mUndoExport.Visible = False
+
+            Rs = New ADODB.Recordset
+
+            Rs.Open("SELECT NoX, PL, PurreStatus FROM Betaling WHERE ID = " & lngFaktID, _
+                AdoCon, _
+                ADODB.CursorTypeEnum.adOpenStatic, _
+                ADODB.LockTypeEnum.adLockOptimistic)
+
+            If Not Rs.EOF Then
+                Status = CInt(DataKonv.IkkeNullTall(Rs.Fields("PurreStatus").Value))
+
+                If GlbSuperBin Then
+                    If Status > 0 Then
+                        mInnfriFakturaPurre.Visible = True
+                    Else
+                        mInnfriFaktura.Visible = True
+                    End If
+                Else
+                    ' Without GlbSuperBin, settling is offered only when PL is true and NoX is
+                    ' either above zero or null.
+                    If (((DataKonv.IkkeNullTall(Rs.Fields("NoX").Value) > 0) And Rs.Fields("PL").Value) OrElse _
+                    IsDBNull(Rs.Fields("NoX").Value) AndAlso Rs.Fields("PL").Value) Then
+                        If Status > 0 Then
+                            mInnfriFakturaPurre.Visible = True
+                        Else
+                            mInnfriFaktura.Visible = True
+                        End If
+                    End If
+                End If
+            End If
+
+            Rs.Close()
+            Rs = Nothing
+
+            ' Changing the remainder is offered only for OpusLang 0 or 4, and only while Ctrl is
+            ' held during the right-click.
+            If (OpusLang = 0) OrElse OpusLang = 4 Then
+                If Control.ModifierKeys = Keys.Control Then
+                    mEndreRest.Visible = True
+                End If
+            End If
+
+            ' Undo export is checked only for OpusLang 0 and status 4.
+            If OpusLang = 0 Then
+                If Status = 4 Then
+                    mUndoExport.Visible = IsExportedToSvea(lngFaktID)
+                End If
+            End If
+
+            mnuInngGiro2.Show(Me, Me.PointToClient(New System.Drawing.Point(MousePosition.X, MousePosition.Y)))
+
+            ' Pending messages are processed so that a menu handler can set GLBLong before it is
+            ' read below. The Popup handlers call the Click handlers, so opening an item also sets
+            ' the code.
+            System.Windows.Forms.Application.DoEvents()
+
+            If GLBLong = 1 Then
+                ' Column 16 holds the PID used to select the patient.
+                lngFaktID = CInt(DV.Rows(Row).Cells.Item(16).Value.ToString)
+
+                ' setter hele manuelt
+                PasVelg(lngFaktID, False)
+
+            ElseIf GLBLong = 3 Or GLBLong = 4 Then
+                Dim strBeskjed As String, strAnt As String
+                lngFaktID = CInt(DV.Rows(Row).Cells(15).Value.ToString)
+
+                ReDim FaktRIDArr(DV.Rows.Count)
+                FaktRIDArr(Row) = lngFaktID
+
+                If pubCID = lngFaktID Or pubCID = 585265 Then
+
+                    strAnt = UserMessage.ShowQuestion(Me, LoadResString(4448))
+
+                    ' 6 is the Yes result of the question dialog.
+                    If strAnt = CStr(6) Then
+
+                        strBeskjed = " "
+                        strAnt = ""
+
+                        ' The prompt repeats while the answer is still the default single space.
+                        ' Cancel returns an empty string, which leaves the loop and skips the
+                        ' settlement.
+                        While strBeskjed = " "
+
+                            strBeskjed = InputBox(strAnt & " " & LoadResString(4449), , " ")
+                            strAnt = LoadResString(4450)
+
+                        End While
+
+                        If strBeskjed <> "" Then
+
+                            lngFaktID = CInt(DV.Rows(Row).Cells(11).Value.ToString)
+                            ColBeltID = lngFaktID
+
+                            lngFaktID = CInt(DV.Rows(Row).Cells(16).Value.ToString)
+                            ColBID = lngFaktID
+
+                            ' Only the settle-with-reminder choice (code 4) first reverses the
+                            ' Kode 3200 journal lines for this invoice, newest first.
+                            If GLBLong = 4 Then
+                                'Må slette eventuelle vanlige åpningsposter på fakturaen: (kan være på flere enn PurreStatus 4)
+                                strP = "SELECT ID FROM Journal WHERE PID = " & ColBID & _
+                                        " AND FaktID = " & ColBeltID & _
+                                        " AND Kode = 3200 ORDER BY Dato DESC"
+
+                                Rs = New ADODB.Recordset
+                                Rs.Open(strP, _
+                                       AdoCon, _
+                                       ADODB.CursorTypeEnum.adOpenForwardOnly, _
+                                       ADODB.LockTypeEnum.adLockReadOnly, _
+                                       -1)
+
+                                If Not Rs.EOF Then
+
+                                    While Not Rs.EOF
+                                        ' Rull bare tilbake hvis det ikke er gjort tidligere.
+                                        If Not JOURNAL1.RolledBackRecord(CInt(Rs.Fields("ID").Value), Nothing) Then
+                                            JOURNAL1.pAterforJournal(CInt(Rs.Fields("ID").Value), blnAterfor, lngAterfor, Nothing, -1)
+                                        End If
+
+                                        Rs.MoveNext()
+                                    End While
+
+                                End If
+
+                                Rs.Close()
+                                Rs = Nothing
+
+                            End If
+
+                            'hvis restbeløpet  ikke er 0, setter vi det = 0
+                            ' Må bruke sqlExec ettersom det ikke skal være unntak.
+                            Dim Ant As Integer
+                            Dim strSql As String
+
+                            ' The invoice is marked paid and its remainder is set to zero,
+                            ' whatever amount was left.
+                            strSql = "Update betaling set Betalt = 1,RestBel = 0 where ID = " & ColBeltID
+                            sqlExecute(strSql, Ant, True)
+
+                            strTekst = LoadResString(4451) & " - " & LoadResString(4423) & " " & DV.Rows(Row).Cells(2).Value.ToString & ". " & LoadResString(4272) & ": " & strBeskjed
+
+                            NewLineInJournal(Row, ColBeltID, strTekst)
+
+                        End If
+
+                    End If
+
+                    UserMessage.ShowWarning(Me, LoadResString(4452))
+                End If
+
+                Dim scrollLineIndex As Integer = DV.FirstDisplayedScrollingRowIndex
+                HentData()
+                If DV.Rows.Count > 0 Then
+                    DV.FirstDisplayedScrollingRowIndex = scrollLineIndex
+                End If
+            ElseIf GLBLong = 5 Then
+                Dim lngGiroPayAccess As Integer = DV.Rows(Row).Cells(15).Value
+                Dim intBusinessActorId As Integer = OPUS.Global.OpusGlobal.Instance().DSControlFiller.GetBusinessActorIDByLicenseID(lngGiroPayAccess)
+                DeleteExportSvea(lngFaktID, intBusinessActorId, Row)
+            End If
+
+            GLBLong = 0
+        End If
+
+        Exit Sub
+
+ERR_SS_RightClick:
+        VisErr("InngGiro2, SS_RightClick")
+
+        Err.Clear()
+    End Sub
+
+	Private Function GetSelectedInvoices() As List(Of OPUS.BusinessLogic.Structs.InvoiceData)
+		Dim i As Short
+		Dim InvoiceDatas As New List(Of OPUS.BusinessLogic.Structs.InvoiceData)
+		Dim InvoiceIDListSmarInvoiceCheck As New List(Of Integer)
+		For i = 0 To DV.Rows.Count - 1
+			' A gray row background is how selection is marked here. ElderixSelectGridRows sets the
+			' same color, so both must change together.
+			If DV.Rows(i).DefaultCellStyle.BackColor = System.Drawing.Color.Gray Then
+				' Column 11 holds the invoice id. Rows with an empty id are skipped.
+				If DV.Item(11, i).Value.ToString <> "" Then
+					InvoiceIDListSmarInvoiceCheck.Add(DV.Item(11, i).Value)
+				End If
+			End If
+		Next i
+		Dim DS As DataSet = InvoiceExport.GetInvoiceRowsOnInvoiceIDs(InvoiceIDListSmarInvoiceCheck)
+        Dim Feil As Boolean = False
+        Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
+		For Each R As DataRow In DS.Tables(0).Rows
+			If CheckValidInvoiceData(R, Feil, format) Then
+				InvoiceDatas.Add(New OPUS.BusinessLogic.Structs.InvoiceData(CInt(R.Item("ID")), CInt(R.Item("RID")), CInt(R.Item("PID")), CInt(R.Item("PurreStatus"))))
+			End If
+		Next
+		Return InvoiceDatas
+	End Function
+
+	Private Sub mExportWithRules_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            ' Business ids follow the active license; with no license the list is empty.
+            Dim businessIdList As List(Of Integer) = GetBlidsAccordingToLicenseProfile()
+            Dim status As OPUS.BusinessLogic.Enums.InvoiceStatusEnum = GetStatusSetting()
+            ' InvalidStatus means neither export license is active, or no export status is set.
+            If status = OPUS.BusinessLogic.Enums.InvoiceStatusEnum.InvalidStatus Then
+                UserMessage.ShowWarning(Me, LoadResString("strWarningNoExportStatusSet"))
+                Exit Sub
+            End If
+            Dim invoiceIdList As New List(Of Integer)
+            Dim feil As Object = False
+            Dim invoices As New List(Of OPUS.BusinessLogic.Structs.InvoiceData)
+            Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
+            Dim dataset As DataSet = InvoiceExport.GetInvoiceRowsByStatus(businessIdList, status)
+            For Each row As DataRow In dataset.Tables(0).Rows
+                If CheckValidInvoiceData(row, feil, format) Then
+                    invoiceIdList.Add(CInt(row.Item("ID")))
+                    Dim invoiceData As OPUS.BusinessLogic.Structs.InvoiceData
+                    ' Only invoiceId is filled in. The OCR check and the OCR creation see nothing
+                    ' else of these invoices.
+                    invoiceData.invoiceId = CInt(row.Item("ID"))
+                    invoices.Add(invoiceData)
+                End If
+            Next
+            If Not CanExportInvoices(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID, invoices) Then
+                Exit Sub
+            End If
+            AddOcrWhenMissing(invoices)
+            Dim frmExportedHistory As New frmExportedInvoiceHistory(invoiceIdList, OPUS.BusinessLogic.Enums.InvoiceStatusEnum.InvalidStatus)
+            ' When nothing is left to export, the grid is not reloaded.
+            If frmExportedHistory.InvoicesToExport > 0 Then
+                frmExportedHistory.ShowDialog()
+            Else
+                UserMessage.ShowWarning(Me, LoadResString("strWarningNoRowsToExportForStatus"))
+                Exit Sub
+            End If
+            ' The grid is reloaded so exported invoices show their new state.
+            HentData()
+
+        Catch ex As Exception
+            Me.HandleError(ex)
+        End Try
+	End Sub
+
+    Private Function GetBlidsAccordingToLicenseProfile() As List(Of Integer)
+        Dim businessIdList As New List(Of Integer)
+        If GlbExportInvoicePerOrganisationLicense Then
+            businessIdList = InvoiceExport.GetExportingBlids(pubEID)
+            ' The warning does not stop the caller, which goes on with an empty id list.
+            If businessIdList.Count < 1 Then
+                UserMessage.ShowWarning(Me, LoadResString("strWarningNoActiveOrganisation"))
+            End If
+        ElseIf GlbExportInvoicePerBusinessLicense Then
+            businessIdList.Add(pubCID)
+        End If
+        Return businessIdList
+     End Function
+
+    Private Sub mExportSelected_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Dim activeHandler = OPUS.Global.OpusGlobal.Instance().ActiveBusinessHandler
+            Dim invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData) = GetSelectedInvoices()
+            If invoices.Count = 0 Then
+                Exit Sub
+            End If
+            If ContainsIllegalStatus(invoices) Then Exit Sub
+            Dim status As OPUS.BusinessLogic.Enums.InvoiceStatusEnum = GetBatchStatusFrom(invoices)
+            Dim invoiceIds As List(Of Integer) = GetInvoiceIdsFrom(invoices)
+            If Not ValidateExportData(invoices) Then Exit Sub
+            ' The export check runs before OCR references are created, so nothing is written when
+            ' export is refused.
+            If Not CanExportInvoices(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID, invoices) Then
+                Exit Sub
+            End If
+            AddOcrWhenMissing(invoices)
+            Dim setting As DataTable = GetEnterpriseOrBusinessSettings()
+            ' Fees are rolled back only when the export format in the settings is the collection
+            ' agency format. Either the stored setting or the user's answer must allow it.
+            If CredicareExportActive(setting) Then
+                If CredicareRollbackActive(invoices, setting) Then
+                    RollbackFeesForCredicare(invoices)
+                End If
+            End If
+            Dim frmExportedHistory As New frmExportedInvoiceHistory(invoiceIds, status)
+            frmExportedHistory.ShowDialog()
+            HentData()
+        Catch ex As Exception
+            Me.HandleError(ex)
+        End Try
+    End Sub
+
+    Private Function ValidateExportData(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As Boolean
+        Dim invoiceErrorCheckList = New List(Of Integer)
+        Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
+        For Each Invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
+            Dim pid As Integer = Invoice.pid
+            ' Each patient id is validated once. For example, three invoices for pid 7 and one for
+            ' pid 9 give two validation calls. The first failure shows its text and stops the
+            ' whole export.
+            If invoiceErrorCheckList.Contains(pid) Then Continue For
+            Dim errorText As String = ""
+            ' This uses the _opusGlobal field, not OpusGlobal.Instance(), so the field must be set
+            ' before an export runs.
+            If Not modFaktura.ValidateInvoiceData(pid, format, _opusGlobal.ActiveBusiness.ActorID, errorText) Then
+                UserMessage.ShowWarning(errorText)
+                Return False
+            Else
+                invoiceErrorCheckList.Add(pid)
+            End If
+        Next
+        Return True
+    End Function
+
+    Private Function GetBusinessInActiveOrganisation() As String
+        Dim businessIDList As List(Of Integer) = InvoiceExport.GetExportingBlids(pubEID)
+        If businessIDList.Count < 1 Then
+            ' The -1 keeps the returned list from being empty.
+            businessIDList.Add(-1)
+            UserMessage.ShowWarning(Me, ProjectResources.strWarningNoActiveOrganisation)
+        End If
+        Return businessIDList.ToStringArray
+    End Function
+
+    Private Sub RollbackFeesForCredicare(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
+        For Each Invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
+            If InvoiceExport.HasInvoiceRemainderFee(Invoice.invoiceId) Then
+                CreditReminderFee(Invoice.invoiceId)
+            End If
+        Next
+    End Sub
+
+    Private Sub CreditReminderFee(invoiceID As Integer)
+        Dim creditJournalId As Integer = InvoiceExport.GtalsaNixIDForRollbackFees(invoiceID)
+        ' A journal id of -1 means there is nothing to credit for this invoice.
+        If creditJournalId <> -1 Then
+            JOURNAL1.CreditFeesForCredicare(creditJournalId)
+        End If
+    End Sub
+
+    Private Function ListInvoicesWithReminderFees(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As String
+        Dim invoiceNumbers As New List(Of String)()
+        For Each invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
+            If InvoiceExport.HasInvoiceRemainderFee(invoice.invoiceId) Then
+                invoiceNumbers.Add(GetInvoiceNrFromDataRow(InvoiceExport.GetInvoiceRowFromID(invoice.invoiceId)))
+            End If
+        Next
+        ' Invoice numbers are joined by commas. This is an empty string when no invoice has a
+        ' reminder fee.
+        Return String.Join(",", invoiceNumbers)
+    End Function
+
+    Private Sub ExportInvoices(idList As List(Of Integer))
+        Try
+            Dim exportFile As String = ""
+            ' This always exports in the collection agency format with status Registered. Errors
+            ' are shown to the user and not rethrown.
+            InvoiceExport.ExportInvoices(OPUS.BusinessLogic.Enums.ExportFormatEnum.Credicare, "", OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID, OPUS.BusinessLogic.Enums.InvoiceStatusEnum.Registered, idList, exportFile)
+            UserMessage.ShowInformation(String.Format(ProjectResources.FAKTKVIT_HasExported, idList.Count.ToString))
+        Catch ex As Exception
+            UserMessage.ShowError(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub DisableSveaFinansExport()
+        ' This only ever disables the export button and never re-enables it.
+        If GlbExportInvoicePerBusinessLicense OrElse GlbExportInvoicePerOrganisationLicense Then
+            Dim opusInstance As OPUS.Global.OpusGlobal = OPUS.Global.OpusGlobal.Instance()
+            If (opusInstance.Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Endre) AndAlso OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser) OrElse opusInstance.Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Administrere) Then
+                Dim controller As Object = New OPUS.BusinessLogic.Controllers.SveaFinansController()
+                Dim sveaFinansExport As Boolean
+                ' The second argument is True under a business license and False under an
+                ' organisation license.
+                If GlbExportInvoicePerBusinessLicense Then
+                    sveaFinansExport = controller.IsSveaFinansExportEnabled(opusInstance.ActiveBusiness.ActorID, True)
+                ElseIf GlbExportInvoicePerOrganisationLicense Then
+                    sveaFinansExport = controller.IsSveaFinansExportEnabled(opusInstance.ActiveBusiness.ActorID, False)
+                End If
+                If sveaFinansExport Then
+                    cmdExport.Enabled = False
+                End If
+            End If
+        End If
+    End Sub
+
+    Private Function CanExportInvoices(businessId As Integer, invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
+        Dim invoicesMissingOcr = GetInvoicesMissingOcr(invoices)
+        ' Settings are read only when some invoice lacks an OCR reference, and they must then
+        ' contain a row.
+        If invoicesMissingOcr.Count <> 0 Then
+            Dim setting As DataTable = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetBusinessSettings(businessId)
+            If Not IsOcrSettingEnabled(CInt(setting.Rows(0).Item("ExportFileType")), businessId) Then
+                Return False
+            End If
+        End If
+        Return True
+    End Function
+
+    Private Sub AddOcrWhenMissing(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
+        ' Nothing is created when OCR is off for the active business.
+        If Not IsOcrEnabled(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID) Then
+            Return
+        End If
+        Dim invoicesMissingOcr = GetInvoicesMissingOcr(invoices)
+        For Each invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoicesMissingOcr
+            CreateOCR(invoice.invoiceId)
+        Next
+    End Sub
+
+    Private Function GetEnterpriseOrBusinessSettings() As DataTable
+        ' Read access to the rollback entity selects the enterprise settings over the active
+        ' business's settings.
+        If OPUS.Global.OpusGlobal.Instance().App.Permission.HasAccess(OPUS.Main.Entity.Økonomi_Fakturering_Fakturaer_Rollbacks, OPUS.Main.Permission.Lese) Then
+            Return InvoiceExport.GetEnterpriseSettings(pubEID)
+        Else
+            Return InvoiceExport.GetBusinessSettings(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID)
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Runs one request from the other module: sets provider and patient scope, marks the given
+    ''' rows, then opens at most one function and closes the form.
+    ''' </summary>
+    Private Sub Elderix()
+        Dim parameterText As String = Me.ElderixParameter
+        Dim functionText As String = Me.ElderixFunction
+        Dim keyIds As List(Of Integer) = Me.ElderixIds
+        'Remove all previous information
+        Me.ElderixParameter = String.Empty
+        Me.ElderixFunction = String.Empty
+        Me.ElderixIds = Nothing
+
+        ' Both texts are needed. If either is empty, the request is only cleared and the form
+        ' stays as it is.
+        If Not String.IsNullOrEmpty(parameterText) AndAlso _
+        Not String.IsNullOrEmpty(functionText) Then
+            Dim bridge As New OPUS.UI.Main.ElderixBridge
+            'parameterText
+            Dim IsThisProvider As Boolean = bridge.IsParameterSet(parameterText, "ThisProvider")
+            Dim IsAllProviders As Boolean = bridge.IsParameterSet(parameterText, "AllProviders")
+            Dim IsActiveOrganization As Boolean = bridge.IsParameterSet(parameterText, "ActiveOrganization")
+            Dim IsThisPatient As Boolean = bridge.IsParameterSet(parameterText, "ThisPatient")
+            Dim IsAllPatients As Boolean = bridge.IsParameterSet(parameterText, "AllPatients")
+            Dim IsPatientInvoice As Boolean = bridge.IsParameterSet(parameterText, "PatientInvoice")
+            Dim IsAllInvoices As Boolean = bridge.IsParameterSet(parameterText, "AllInvoices")
+            ' If no known scope parameter is present, nothing further happens, IsStartedFromElderix
+            ' stays unchanged and the form is not closed.
+            If IsThisProvider OrElse IsAllProviders OrElse IsActiveOrganization _
+            OrElse IsThisPatient OrElse IsAllPatients OrElse IsPatientInvoice OrElse IsAllInvoices Then
+                IsStartedFromElderix = True
+                'Organization
+                If IsThisProvider Then
+                    'This provider
+                    DenneBehOpt.Checked = True
+                ElseIf IsAllProviders Then
+                    'All providers
+                    AlleBehOpt.Checked = True
+                ElseIf IsActiveOrganization Then
+                    'Active organization
+                    rdioBtnActiveOrganisation.Checked = True
+                End If
+                'Patient
+                If IsThisPatient Then
+                    HentetPasOpt.Checked = True
+                ElseIf IsAllPatients Then
+                    AllePasOpt.Checked = True
+                ElseIf IsPatientInvoice Then
+                    rdioBtnPatientInvoicesOpt.Checked = True
+                ElseIf IsAllInvoices Then
+                    rdioBtnAllInvoicesOpt.Checked = True
+                End If
+                'Gridrows
+                If Not keyIds Is Nothing AndAlso keyIds.Count > 0 Then
+                    ElderixSelectGridRows(keyIds)
+                End If
+
+                ' Export history is opened without checking a button. The other three run only if
+                ' their button is enabled when this line is reached. Only the first match runs.
+                If bridge.IsFunctionFound(functionText, "ExportedInvoiceHistory") Then
+                    OpenExportedInvoiceHistory()
+                ElseIf bridge.IsFunctionFound(functionText, "PaymentPlan") AndAlso BetAvtPB.Enabled Then
+                    OpenPaymentPlan()
+                ElseIf bridge.IsFunctionFound(functionText, "PaymentReminder") AndAlso PurringPB.Enabled Then
+                    OpenReminder()
+                ElseIf bridge.IsFunctionFound(functionText, "PaymentExport") AndAlso cmdExport.Enabled Then
+                    OpenMenuExport()
+                End If
+                ' Closes even when no function matched or its button was disabled.
+                Me.Close()
+            End If
+        End If
+    End Sub
+
+    Private Function IsExportedToSvea(ByVal invoiceId As Integer)
+        Dim isInvoiceExported = (New OPUS.BusinessLogic.Controllers.SveaFinansController).IsInvoiceExportedToSvea(invoiceId)
+        Return isInvoiceExported
+    End Function
+
+    ''' <summary>
+    ''' The order is deleted at Svea Finans first. Local data is touched only if that succeeds. On
+    ''' failure the controller's errorMessage is shown and nothing local changes.
+    ''' </summary>
+    Private Sub DeleteExportSvea(ByVal invoiceId As Integer, ByVal businessId As Integer, ByVal row As Integer)
+        If OPUS.UI.General.UserMessage.ShowQuestion(String.Format(ProjectResources.FAKTBET_QuestionUndoExport, "Svea Finans")) = DialogResult.Yes Then
+            Dim errorMessage As String = ""
+            Dim isOrderDeleted = (New OPUS.BusinessLogic.Controllers.SveaFinansController).DeleteOrder(invoiceId, businessId, errorMessage)
+
+            If isOrderDeleted Then
+                Dim export_batch_guid As String = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetExportetBatchGUID(invoiceId)
+                ' With no stored batch GUID, nothing local is undone, and no message or reload
+                ' follows.
+                If Not String.IsNullOrEmpty(export_batch_guid) Then
+                    ' New Guid throws FormatException if the stored text is not a valid GUID.
+                    Dim batch_guid As New Guid(export_batch_guid)
+                    ' This must be read before DeleteExportBatch, because it is looked up by the
+                    ' batch that is about to be removed.
+                    Dim invoiceStatusBeforeExport = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetInvoiceStatusBeforeExport(batch_guid)
+                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.DeleteExportBatch(batch_guid)
+                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.ResetInvoiceStatusAfterBatchDelete(invoiceId, invoiceStatusBeforeExport)
+                    OPUS.UI.General.UserMessage.ShowInformation(ProjectResources.FAKTBET_InvoiceExportUndoed)
+
+                    ' Reloads so the grid shows the restored status.
+                    Me.HentData()
+                End If
+            Else
+                OPUS.UI.General.UserMessage.ShowError(errorMessage)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub mUndoExport_Click(sender As Object, e As System.EventArgs)
+
+        ' The click only records the chosen action in GLBLong. No undo is done here.
+        GLBLong = MenuAction.UndoExport
+
+    End Sub
+
+    Private Sub AKontoBetPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Try
+
+            Dim obj As New RegBet
+            ' An on-account payment needs a fetched patient. The invoice and payment-method fields
+            ' are hidden because no invoice is involved.
+            If GLBPID > 0 Then
+                If Not GlbSuperBin Then
+                    obj.RID = pubCID
+                Else
+                    obj.RID = VB6.GetItemData(cboClinic, cboClinic.SelectedIndex)
+                End If
+
+                obj.PID = GLBPID
+                obj.lbl0.Visible = False
+                obj.lbl1.Visible = False
+                obj.FaktL.Visible = False
+                obj.BelL.Visible = False
+                obj.KortOpt.Visible = False
+                obj.KKortOpt.Visible = False
+                obj.KontantOpt.Visible = False
+                ' Only Sweden shows the invoiced checkbox.
+                If OpusLang = 1 Then
+                    obj.chkFakturerad.Visible = True
+                End If
+                obj.Text = LoadResString(4414)
+                obj.ShowDialog()
+                obj = Nothing
+            Else
+                UserMessage.ShowWarning(Me, LoadResString(4415))
+            End If
+        Catch ex As System.Exception
+            VisErr(Me, ex, "InngGiro2.AKontoBetPB_Click")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' CheckedChanged fires for the radio being unchecked too. Acting only on the checked one loads
+    ''' the data once per switch.
+    ''' </summary>
+    Private Sub AlleBehOpt_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+        If Not eventSender.Checked Then Exit Sub
+        BetAvtPB.Enabled = False
+        cmdExport.Enabled = False
+
+        ' In the all-clinics view, payment plan and export are off. Reminders and TapPB stay
+        ' available only for super users or the business checked below.
+        If Not GlbSuperBin Then
+            TapPB.Enabled = False
+            PurringPB.Enabled = False
+        End If
+        If OpusGlobal.Instance.App.MinorType = OPUS.Main.MinorApplicationType.CareSystemAdmin AndAlso CType(OpusGlobal.Instance.ActiveBusiness, OPUS.Data.Main.Actor).ActorID = OPUS.Main.ActiveBusiness.HelsesekretariatBPCS2 Then
+            'Has access to carry out invoice related tasks (i.e. Betal.avt etc)
+            PurringPB.Enabled = True
+            If OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.AdministerInvoice, OPUS.Main.Permission.ListAndPreview) Then
+                TapPB.Enabled = True
+            End If
+            If GlbExportInvoicePerOrganisationLicense Then
+                ' Export needs GrantedAll together with a connection to the active enterprise, or
+                ' SpecialAccess on its own.
+                If (OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.GrantedAll) And OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser) Or OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.SpecialAccess) Then
+                    cmdExport.Enabled = True
+                Else
+                    cmdExport.Enabled = False
+                End If
+            End If
+        End If
+        ' During Load the radio defaults fire this handler before Loaded is set. The guard stops a
+        ' premature HentData.
+        If Loaded Then HentData()
+    End Sub
+
+    Private Sub DelBetPB_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+        Dim IsFinans As Boolean
+        Try
+
+            If Dv.CurrentCell IsNot Nothing Then
+                If IsInvoicePaid() Then
+                    Exit Sub
+                End If
+                Dim rowIdong As Integer = Dv.CurrentCell.RowIndex
+                Dim PID As Integer = Dv.Rows(rowIdong).Cells(16).Value
+
+                ' The warning only informs. The partial payment dialog still opens afterwards.
+                If OpusLang = 0 AndAlso CInt(Dv.Rows(rowIdong).Cells(3).Value) = -32000 Then
+                    UserMessage.ShowWarning(ProjectResources.FAKTBET_ReturnRejectedPayments)
+                End If
+
+                ' In Denmark, invoices for business, clinic or municipality contacts get no
+                ' partial payment dialog here.
+                Select Case OpusLang
+                    Case 0 'Norge
+                    Case 1 'Sverige
+                    Case 2 'Danmark
+                        Dim splitCategory = IsTypeOfContact(PID)
+                        If splitCategory = frmSplitAmount.EnumSplitCategory.opBusiness _
+                            OrElse splitCategory = frmSplitAmount.EnumSplitCategory.opClinic _
+                            OrElse splitCategory = frmSplitAmount.EnumSplitCategory.opMunicipality Then
+                            IsFinans = True
+                        End If
+                    Case 3 'Finland
+                    Case 4 'Germany
+
+                End Select
+
+                If Not IsFinans Then
+                    ' Payments can only be registered on rows of the logged-in clinic (column 15),
+                    ' unless pubCID is 585265.
+                    If pubCID = Dv.Rows(rowIdong).Cells(15).Value Or pubCID = 585265 Then
+                        Dim myRegBet As New RegBet
+                        myRegBet.RID = Dv.Rows(rowIdong).Cells(15).Value
+                        myRegBet.FullBet = False
+                        myRegBet.PID = PID
+                        myRegBet.ID = Dv.Rows(rowIdong).Cells(11).Value
+                        myRegBet.FaktL.Text = Dv.Rows(rowIdong).Cells(2).Value.ToString
+                        myRegBet.Text = LoadResString(4420)
+                        myRegBet.Status = Dv.Rows(rowIdong).Cells(9).Value
+                        myRegBet.ShowDialog()
+                        ' The scroll position is saved before the reload so the list stays where
+                        ' the user was.
+                        rowIdong = Dv.FirstDisplayedScrollingRowIndex
+                        HentData()
+
+                        If Dv.Rows.Count > 0 Then Dv.FirstDisplayedScrollingRowIndex = rowIdong
+                    Else
+                        UserMessage.ShowWarning(Me, LoadResString(4421))
+                    End If
+                End If
+
+            Else
+                UserMessage.ShowInformation(Me, LoadResString(4419))
+            End If
+        Catch ex As Exception
+            VisErr(Me, ex, "InngGiro2.DelBetPB_Click")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RID comes from the clinic selector for super users, otherwise from the logged-in clinic. The
+    ''' dialog result is returned to the raiser of the regress event.
+    ''' </summary>
+    Private Function RegisterRegressPayment(ByVal eventSender As Object, ByVal e As OPUS.Global.RegisterRegressEventArgs) As System.Windows.Forms.DialogResult
+        Dim myRegBet As New RegBet
+        If Not GlbSuperBin Then
+            myRegBet.RID = pubCID
+        Else
+            myRegBet.RID = VB6.GetItemData(cboClinic, cboClinic.SelectedIndex)
+        End If
+        myRegBet.PID = e.PatientActorId
+        myRegBet.ID = e.BetalingID
+        myRegBet.FaktL.Text = e.InvoiceNo.ToString
+        myRegBet.sType = "Regress"
+        Dim res As System.Windows.Forms.DialogResult = myRegBet.ShowDialog()
+        myRegBet = Nothing
+        Return res
+    End Function
+
+    Private Sub FullBetPB_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+        Try
+
+            Dim tmpVar As Integer, Pbel As Double
+            Dim IsFinans As Boolean
+            Dim splitCategory As frmSplitAmount.EnumSplitCategory
+
+            Dim PID As Integer
+
+            Dim myRegBet As New RegBet
+            If Dv.CurrentCell IsNot Nothing Then ' Finnes det ingen linjer kan man ikke velge desel.kod=NullStr. Finnes ingen linje er CellValue = ""
+                If IsInvoicePaid() Then
+                    Exit Sub
+                End If
+                tmpVar = Dv.CurrentCell.RowIndex
+                If pubCID = Dv.Rows(tmpVar).Cells(15).Value Or pubCID = 585265 Then
+                    IsFinans = False
+
+                    Select Case OpusLang
+                        Case 0  'Norge
+                        Case 1 'Sverige
+                        Case 2 'Danmark
+                            PID = Dv.Rows(tmpVar).Cells(16).Value
+                            splitCategory = IsTypeOfContact(PID)
+                            If splitCategory = frmSplitAmount.EnumSplitCategory.opBusiness _
+                                OrElse splitCategory = frmSplitAmount.EnumSplitCategory.opClinic _
+                                OrElse splitCategory = frmSplitAmount.EnumSplitCategory.opMunicipality Then
+                                IsFinans = True
+                            End If
+                        Case 3 'Finland
+                        Case 4 'Tyskland
+
+                    End Select
+
+                    ' In Denmark, business, clinic and municipality invoices are split as a
+                    ' percentage instead of paid in full. DefInstance is cleared so the next split
+                    ' starts with a new form.
+                    If IsFinans Then
+                        With frmSplitAmount.DefInstance
+                            .opEnumSplitCategory = splitCategory
+                            .opEnumSplitType = frmSplitAmount.EnumSplitType.opPercentage
+                            .lngPaymentID = Dv.Rows(tmpVar).Cells(11).Value
+                            .lngPid = Dv.Rows(tmpVar).Cells(16).Value
+                            .ShowDialog()
+                            frmSplitAmount.DefInstance = Nothing
+
+                        End With
+                    Else
+
+                        myRegBet.RID = Dv.Rows(tmpVar).Cells(15).Value
+                        myRegBet.FullBet = True
+                        myRegBet.PID = Dv.Rows(tmpVar).Cells(16).Value
+                        myRegBet.ID = Dv.Rows(tmpVar).Cells(11).Value
+                        ' Column 22 holds the invoice amount handed to the full payment dialog.
+                        myRegBet.dblFaktBel = Dv.Rows(tmpVar).Cells(22).Value ' Dokumentasjon
+                        myRegBet.FaktL.Text = Dv.Rows(tmpVar).Cells(2).Value.ToString
+                        myRegBet.Text = LoadResString(4422)
+                        myRegBet.Status = Dv.Rows(tmpVar).Cells(9).Value
+                        myRegBet.ShowDialog()
+                        myRegBet = Nothing
+                    End If
+                    HentData()
+
+                    ' The selected row is only scrolled to again when it still exists after the
+                    ' reload, since paid rows may leave the list.
+                    If Dv.Rows.Count > 0 And Dv.Rows.Count > tmpVar Then Dv.FirstDisplayedScrollingRowIndex = tmpVar
+                Else
+                    UserMessage.ShowWarning(Me, LoadResString(4421))
+                End If
+            Else
+                UserMessage.ShowInformation(Me, LoadResString(4419))
+            End If
+            ' Focus is returned to the grid so the keyboard works right after the dialog.
+            Dv.Select()
+        Catch ex As Exception
+            VisErr(Me, ex, "InngGiro2.FullBetPB_Click")
+        End Try
+    End Sub
+
+    Private Sub HentData()
+        Dim aa As Integer
+        Dim SqlString As String = ""
+        Dim CompString As String = ""
+        Dim FrString As String = ""
+        Dim OCR As String = ""
+
+
+        ' Stays False while the grid is rebuilt, so other handlers can tell the rows are
+        ' incomplete.
+        DataLoaded = False
+
+        Cursor.Current = Cursors.WaitCursor
+        DV.Rows.Clear()
+
+        CompString = "Betaling.*" _
+                           & ", Customer.ActorType" _
+                           & ", Customer.CompanyName" _
+                           & ", Customer.CustomerNo as Code1," _
+                           & "Customer.LastName as Navn, Customer.FirstName as Fornavn," _
+                           & "Customer.Address1 as Adr1,Customer.Address2 as adr2,Customer.Postalcode as postnr, " _
+                           & "Customer.AddressProtection, " _
+                           & "ExportedInvoiceBatch.FileFormat "
+
+        ' The right outer join keeps every payment, even one never exported; its file format is
+        ' then empty. A payment in several exported batches appears once per batch.
+        FrString = "ExportedInvoiceBatch " _
+                       & "INNER JOIN ExportedInvoices ON ExportedInvoiceBatch.ExportedInvoiceBatchGUID = ExportedInvoices.ExportedInvoiceBatch_GUID " _
+                       & "RIGHT OUTER JOIN Betaling ON ExportedInvoices.Betaling_ID = Betaling.ID " _
+                       & "LEFT OUTER JOIN Customer ON Betaling.PID = Customer.ActorID "
+
+        SqlString = "SELECT " & CompString & " FROM " & FrString & " WHERE Betaling.Slettet = 0 And Betaling.RestBel <> 0"
+
+
+        If HentetPasOpt.Checked = True Then
+            SqlString = SqlString & " AND Betaling.PID = " & GLBPID
+        End If
+
+        If GlbSuperBin Then
+            If DenneBehOpt.Checked Then
+                SqlString = SqlString & " And Betaling.BID = " & pubWID
+            End If
+            ' Item data 0 on the clinic list adds no clinic filter.
+            If VB6.GetItemData(cboClinic, cboClinic.SelectedIndex) <> 0 Then
+                SqlString = SqlString & " And Betaling.RID = " & VB6.GetItemData(cboClinic, cboClinic.SelectedIndex)
+            End If
+        Else
+            If DenneBehOpt.Checked Then
+                SqlString = SqlString & " And Betaling.RID = " & pubCID
+            ElseIf rdioBtnActiveOrganisation.Checked Then
+                SqlString = SqlString & " And Betaling.RID IN ( " & GetBusinessInActiveOrganisation() & " ) "
+            End If
+        End If
+
+        Dim strPurreStatus As String = ""
+        ' Tabs 1 to 4 show PurreStatus 0 to 3. Tab 5 shows status 4 together with -1. Tab 0 adds
+        ' no filter and leaves strPurreStatus empty.
+        Select Case tabPaymentStatus.SelectedIndex
+            Case 1, 2, 3, 4
+                strPurreStatus = tabPaymentStatus.SelectedIndex - 1
+                SqlString = SqlString & " AND PurreStatus = " & strPurreStatus
+            Case 5
+                strPurreStatus = tabPaymentStatus.SelectedIndex - 1
+                SqlString = SqlString & " AND (PurreStatus = " & strPurreStatus & " OR PurreStatus = -1)"
+
+        End Select
+
+        ' Sorting by number, then sub-number, keeps the parts of one invoice next to each other.
+        SqlString = SqlString & " ORDER BY [no], [noX]"
+
+        GiroRs = New ADODB.Recordset
+        ' A client-side cursor is needed so the recordset still works after its connection is
+        ' cleared below.
+        GiroRs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        GiroRs.Open(SqlString, AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        GiroRs.ActiveConnection = Nothing
+
+        ' The file format column only means something in the status-4 view, so it is shown only
+        ' there.
+        If strPurreStatus = "4" Then
+            DV.Columns(26).Visible = True
+        Else
+            DV.Columns(26).Visible = False
+        End If
+
+        DV.Columns(10).Visible = False
+
+        If Not GiroRs.EOF Then
+            Cursor.Current = Cursors.WaitCursor
+            Do Until GiroRs.EOF
+                aa = aa + 1
+
+                Dim row As New DataGridViewRow
+                row.CreateCells(DV)
+                row.Height = 16
+                row.Cells(0).Value = aa
+                row.Cells(1).Value = GetProviderNo(IkkeNullTall(GiroRs("BID").Value))
+                ' With a sub-number the reference is "B-No-NoX", or "BP-" when PL is set, e.g. No
+                ' 1023, NoX 2, PL set gives "BP-1023-2". Without one it is "P-No" or just No. Cell
+                ' 23 keeps PL as the text "True" or "False".
+                If IkkeNullTall(GiroRs("NoX").Value) > 0 Then
+                    If GiroRs("PL").Value = True Then
+                        row.Cells(2).Value = "BP-" & IkkeNullTall(GiroRs("No").Value) & "-" & GiroRs("NoX").Value
+                        row.Cells(23).Value = "True"
+                    Else
+                        row.Cells(2).Value = "B-" & IkkeNullTall(GiroRs("No").Value) & "-" & GiroRs("NoX").Value
+                        row.Cells(23).Value = "False"
+                    End If
+                Else
+                    If GiroRs("PL").Value = True Then
+                        row.Cells(2).Value = "P-" & IkkeNullTall(GiroRs("No").Value)
+                        row.Cells(23).Value = "True"
+                    Else
+                        row.Cells(2).Value = CStr(IkkeNullTall(GiroRs("No").Value))
+                        row.Cells(23).Value = "False"
+                    End If
+                End If
+
+                row.Cells(24).Value = IkkeNullTall(GiroRs("No").Value)
+                row.Cells(25).Value = IkkeNullTall(GiroRs("NoX").Value)
+                row.Cells(7).Value = GiroRs("Dato").Value
+
+                row.Cells(3).Value = IkkeNull(GiroRs("Code1").Value)
+
+                ' Each OpusLang value groups the OCR digits differently. Value 4 leaves the cell
+                ' empty.
+                Select Case OpusLang
+                    Case 0
+                        OCR = IkkeNull(GiroRs("OCR").Value)
+                        If OCR <> "" Then
+                            row.Cells(4).Value = VB6.Format(OCR, "000 00000 00000")
+                        End If
+                    Case 1
+                        OCR = IkkeNull(GiroRs("OCR").Value)
+                        If OCR <> "" Then
+                            row.Cells(4).Value = VB6.Format(OCR, "000000 00000 00000 00000")
+                        End If
+                    Case 2
+                        OCR = IkkeNull(GiroRs("OCR").Value)
+                        If OCR <> "" Then
+                            row.Cells(4).Value = VB6.Format(OCR, "00000 00000 00000")
+                        End If
+                    Case 3
+                        OCR = IkkeNull(GiroRs("OCR").Value)
+                        If OCR <> "" Then
+                            row.Cells(4).Value = VB6.Format(OCR, "00000 00000 00000 00000")
+                        End If
+                    Case 4
+                End Select
+
+                ' Type 1 gets its name through the address protection helper. Negative types show
+                ' the company name. Any other type leaves the name cell empty.
+                Select Case GiroRs("Actortype").Value
+                    Case 1
+                        row.Cells(5).Value = OPUS.BusinessLogic.Helpers.AddressProtection.GetPatientName( _
+                         IkkeNull(GiroRs("Navn").Value), _
+                         IkkeNull(GiroRs("Fornavn").Value), _
+                         IkkeNullTall(GiroRs("AddressProtection").Value))
+
+                    Case Is < 0
+                        row.Cells(5).Value = IkkeNull(GiroRs("CompanyName").Value)
+                End Select
+
+                row.Cells(17).Value = IkkeNull(GiroRs("Fornavn").Value)
+                row.Cells(18).Value = IkkeNull(GiroRs("Navn").Value)
+                row.Cells(19).Value = IkkeNull(GiroRs("Adr1").Value)
+                row.Cells(20).Value = IkkeNull(GiroRs("Adr2").Value)
+                row.Cells(21).Value = IkkeNull(GiroRs("Postnr").Value)
+
+                row.Cells(8).Value = GiroRs("RestBel").Value
+                Dim cl As System.Drawing.Color
+                cl = row.DefaultCellStyle.BackColor
+
+                ' The order matters because the first match wins. Status 4 is always orange.
+                ' Statuses 1 to 3 and 0 or null are coloured only once their next reminder date
+                ' has passed. Cyan marks a payment that is past due with no reminder due yet.
+                If IkkeNullTall(GiroRs("PurreStatus").Value) = 4 Then
+                    cl = Drawing.Color.Orange
+                ElseIf IkkeNullTall(GiroRs("PurreStatus").Value) >= 2 And GiroRs("NestePurring").Value < Now Then
+                    cl = Drawing.Color.Magenta
+                ElseIf IkkeNullTall(GiroRs("PurreStatus").Value) = 1 And GiroRs("NestePurring").Value < Now Then
+                    cl = Drawing.Color.Red
+                ElseIf (IkkeNullTall(GiroRs("PurreStatus").Value) = 0 Or IsDBNull(GiroRs("PurreStatus").Value)) And GiroRs("NestePurring").Value < Now Then
+                    cl = Drawing.Color.Yellow
+                ElseIf GiroRs("Forfall").Value < Now Then
+                    cl = Drawing.Color.Cyan
+                End If
+                row.DefaultCellStyle.BackColor = cl
+                row.Cells(9).Value = CStr(IkkeNullTall(GiroRs("PurreStatus").Value))
+                row.Cells(11).Value = CStr(IkkeNullTall(GiroRs("ID").Value))
+                row.Cells(12).Value = GiroRs("Forfall").Value
+                Dim newday As Date
+                newday = GiroRs("Forfall").Value
+                Dim newtime As TimeSpan
+                ' TimeSpan.Days drops the part of a day, so 10 days 23 hours overdue shows 10.
+                ' Zero or a negative value (not yet due) is shown blank.
+                newtime = Now.Subtract(newday)
+                iNumberOfDays = newtime.Days
+                row.Cells(13).Value = CStr(IkkeNullTall(iNumberOfDays))
+                If row.Cells(13).Value <= 0 Then
+                    row.Cells(13).Value = " "
+                End If
+
+                ' Without a next reminder date, the due date plus the configured days to the first
+                ' reminder is shown, e.g. due date plus 14 days.
+                If IkkeNullDato(GiroRs("NestePurring").Value) > Date.MinValue Then
+                    row.Cells(14).Value = GiroRs("NestePurring").Value
+                Else
+                    row.Cells(14).Value = DateAdd(DateInterval.Day, objWkr.DgForfallTilPurr1, CDate(GiroRs("Forfall").Value))
+                End If
+                row.Cells(15).Value = CStr(IkkeNullTall(GiroRs("RID").Value))
+                row.Cells(16).Value = CStr(IkkeNullTall(GiroRs("PID").Value))
+                row.Cells(22).Value = IkkeNullTall(GiroRs("Bel").Value)
+
+                If strPurreStatus = "4" Then
+                    row.Cells(26).Value = IkkeNull(GiroRs("Fileformat").Value)
+                End If
+
+                DV.Rows.Add(row)
+
+                GiroRs.MoveNext()
+            Loop
+            Cursor.Current = Cursors.Default
+        End If
+        Cursor.Current = Cursors.Default
+        DataLoaded = True
+        BetAvtPB.Enabled = False
+    End Sub
+
+    Private Sub HentetPasOpt_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If eventSender.Checked Then
+
+            If Not (AlleBehOpt.Checked) And HentetPasOpt.Checked Then
+                If OpusLang = 4 Then
+                    BetAvtPB.Enabled = WkrPrint.UseOCR
+                Else
+                    BetAvtPB.Enabled = True
+                End If
+            Else
+                BetAvtPB.Enabled = False
+            End If
+
+            ' Loaded keeps the grid from being queried while the form is still setting up its
+            ' options.
+            If Loaded = True Then
+                HentData()
+            End If
+        End If
+        DisableSveaFinansExport()
+    End Sub
+
+    Private Sub HistPB_Click(sender As Object, e As EventArgs)
+        OpenExportedInvoiceHistory()
+    End Sub
+
+	Private Sub OpenReminder()
+		Dim intGridPos As Integer
+		On Error GoTo ErrorHandler
+		
+		' The button is disabled so it can't be clicked again while the dialog is open. Both exit
+		' paths enable it again.
+		PurringPB.Enabled = False
+		
+		MainOpus.ResettPurrGlobale()
+		'Hente liste med bet klare til purring
+		
+		If FinnMerking() <> 0 Then
+			'Gjør klar global for iRegBet.ID og viser form PurreGebyro
+            PurreGebyr.DefInstance.ShowDialog()
+			' Printing runs only when GlbPurrAvbrutt is False after the fee dialog closes.
+			If Not GlbPurrAvbrutt Then
+				PrintReminders()
+			End If
+			' The scroll position is kept across HentData. It is restored only on a non-empty
+			' grid, because an empty DataGridView rejects the assignment. A saved index past the
+			' new row count raises into the error handler.
+			intGridPos = DV.FirstDisplayedScrollingRowIndex
+			
+			HentData()
+			If DV.Rows.Count > 0 Then
+				DV.FirstDisplayedScrollingRowIndex = intGridPos
+			End If
+		Else
+            OPUS.UI.General.UserMessage.ShowWarning(Me, LoadResString(4434))
+            '"Ingen nye purringer")
+		End If
+		
+		PurringPB.Enabled = True
+		
+		Exit Sub
+		
+ErrorHandler: 
+		VisErr("InngGiro2, OpenReminder_Error")
+        'UPGRADE_NOTE: Clear was upgraded to Clear. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="9B7D5ADD-D8FE-4819-A36C-6DEDAF088CC7"'
+        Err.Clear()
+		PurringPB.Enabled = True
+	End Sub
+
+    Private Sub BetAvtPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        OpenPaymentPlan()
+    End Sub
+
+    Sub mEndreForfall_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        mEndreForfall_Click(eventSender, eventArgs)
+    End Sub
+
+    Private Sub ActiveOrganisationOpt_CheckedChanged(sender As Object, e As EventArgs)
+        ' sender is late-bound here, so it must expose Checked.
+        If sender.Checked Then
+            BetAvtPB.Enabled = False
+            ' Super users keep these two buttons enabled.
+            If Not MainOpus.GlbSuperBin Then
+                TapPB.Enabled = False
+                PurringPB.Enabled = False
+            End If
+            If GlbExportInvoicePerOrganisationLicense Then
+                ' Export needs change access on a connected enterprise, or administer access.
+                If (OPUS.Global.OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Endre) And OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser) Or OPUS.Global.OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Administrere) Then
+                    cmdExport.Enabled = True
+                Else
+                    cmdExport.Enabled = False
+                End If
+                Me.ApplyPermissions()
+            End If
+            ' Loaded keeps this from reloading the grid while the form is still being set up.
+            If Loaded Then HentData()
+        End If
+        ' This runs last and on both checked and unchecked, so it can turn off the export button
+        ' enabled above.
+        DisableSveaFinansExport()
+    End Sub
+
+    Private Function ReminderQuestion(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As Boolean
+        Dim answer As Boolean = True
+        Dim invoicesWithFeesToRollback As String = ListInvoicesWithReminderFees(invoices)
+        ' With no fees to roll back the user is not asked, and the answer stays True.
+        If invoicesWithFeesToRollback <> "" Then
+            answer = (UserMessage.ShowQuestion(Me, String.Format(ProjectResources.FAKTKVIT_CredicareDoubleFees, invoicesWithFeesToRollback)) = Windows.Forms.DialogResult.Yes)
+        End If
+        Return answer
+    End Function
+
+    Private Sub Form_Shown(sender As Object, e As EventArgs)
+        ' This runs after load, so it overrides any enabling done while the form was set up.
+        DisableSveaFinansExport()
+        Elderix()
+    End Sub
+
+    Private Function GetInvoiceExportFormat() As OPUS.BusinessLogic.Enums.ExportFormatEnum
+        ' Only the first settings row is used; an empty table throws here.
+        Return GetEnterpriseOrBusinessSettings.Rows(0).Item("ExportFileType")
+    End Function
+
+    Private Sub AllePasOpt_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+        If eventSender.Checked Then
+            BetAvtPB.Enabled = False
+            If Loaded Then HentData()
+        End If
+
+        ' This runs on both check and uncheck.
+        DisableSveaFinansExport()
+    End Sub
+
+    Private Sub DenneBehOpt_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If eventSender.Checked Then
+
+            ' Only registering payments is allowed when all patients are listed for this clinic.
+            If DenneBehOpt.Checked And AllePasOpt.Checked Then
+                'only registration of payment in this case
+                BetAvtPB.Enabled = False
+            Else
+                If OpusLang = 4 Then
+                    BetAvtPB.Enabled = WkrPrint.UseOCR
+                Else
+                    BetAvtPB.Enabled = True
+                End If
+            End If
+            If OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.AdministerInvoice, OPUS.Main.Permission.ListAndPreview) Then
+                TapPB.Enabled = True
+            Else
+                TapPB.Enabled = False
+            End If
+            If OpusLang = 4 Then
+                PurringPB.Enabled = WkrPrint.UseOCR
+            Else
+                PurringPB.Enabled = True
+            End If
+            If GlbExportInvoicePerBusinessLicense Or GlbExportInvoicePerOrganisationLicense Then
+                If (OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.GrantedAll) And OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser) Or OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.SpecialAccess) Then
+                    cmdExport.Enabled = True
+                Else
+                    cmdExport.Enabled = False
+                End If
+                ' The export button state is set first so the base permission pass works from the
+                ' current toolbar.
+                MyBase.ApplyPermissions() ' at this stage we have certain toolbar options visible, compute and activate
+            End If
+            If Loaded Then HentData()
+        End If
+
+        DisableSveaFinansExport()
+    End Sub
+
+    Private Sub InngGiro2_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Translate()
+        InitializeTabPages()
+        cmdExport.Enabled = False
+        EnableHistoryButton()
+
+        rdioBtnActiveOrganisation.Visible = False ' only enabled for nationwide active business
+        If GlbExportInvoicePerBusinessLicense Or GlbExportInvoicePerOrganisationLicense Then
+            If (OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.GrantedAll) And OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser) Or OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.SpecialAccess) Then
+                cmdExport.Enabled = True
+            End If
+            If GlbExportInvoicePerOrganisationLicense Then
+                rdioBtnActiveOrganisation.Visible = True
+            End If
+        End If
+
+        ' Loaded is only set just before HentData. Setting cboClinic and the radios earlier fires
+        ' change events that must not reload the data.
+        Me.SetBounds(0, 0, 900, 600)
+
+        IniDV()
+
+        ' Without access to past treatment and to invoices, the treatment-related columns, tab 6
+        ' and the invoice-scope radios are hidden.
+        If Not OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ViewPastTreatment, OPUS.Main.Permission.ListAndPreview) And Not OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ViewInvoices, OPUS.Main.Permission.ListAndPreview) Then
+            Column7.Visible = False
+            Column11.Visible = False
+            tabPaymentStatus.Controls.Remove(tabStatus6)
+            rdioBtnAllInvoicesOpt.Visible = False
+            rdioBtnPatientInvoicesOpt.Visible = False
+        End If
+
+        'Avd mod
+        If OpusGlobal.Instance.App.Permission.HasAccess(OPUS.Main.Entity.InvoiceExternal, OPUS.Main.Permission.ListAndPreview) Or CType(OpusGlobal.Instance.ActiveBusinessHandler, OPUS.Global.BusinessHandlerBase).Permission.HasAccess(OPUS.Main.Entity.ExportInvoiceToExcel, OPUS.Main.Permission.ListAndPreview) Then
+            ' The form is widened and Print/Close moved to make room for the Excel button.
+            Me.ClientSize = New System.Drawing.Size(870, 507)
+            cmdPrint.Location = New Point(680, 0)
+            LukkPB.Location = New Point(704, 0)
+            cmdExcel.Enabled = True
+            cmdExcel.Visible = True
+        Else
+            cmdExcel.Enabled = False
+            cmdExcel.Visible = False
+        End If
+        cmdPrint.Visible = True
+        If GlbUseOCR Then cmdSearch0.Visible = True
+
+		' In Germany, payment plan, reference search and reminders depend on the worker's OCR
+		' setting. This means IniWorker must run first.
+		If OpusLang = 4 Then
+			WkrPrint.IniWorker(pubWID, pubCID)
+			BetAvtPB.Enabled = WkrPrint.UseOCR
+			cmdSearch0.Enabled = WkrPrint.UseOCR
+			PurringPB.Enabled = WkrPrint.UseOCR
+		End If
+
+		If GlbSuperBin Then
+			cboClinic.Visible = True
+            FillCboClinic(cboClinic, False, True, False, True)
+            SetcboClinic(cboClinic)
+            ' The clinic selector is only changeable when pubCID is 585265. Otherwise it stays
+            ' fixed on the clinic chosen by SetcboClinic.
+            If (pubCID <> 585265) Then
+                cboClinic.Enabled = False
+            Else
+                cboClinic.SelectedIndex = 0
+            End If
+            ' At 96 DPI (15 twips per pixel) this is about 47 px panel height, with the combo at
+            ' 22 px top and 96 px left.
+            TopPanel.Height = VB6.TwipsToPixelsY(710)
+            cboClinic.Top = VB6.TwipsToPixelsY(325)
+            cboClinic.Left = VB6.TwipsToPixelsX(1440)
+        End If
+
+		bCancel = False
+		Loaded = True
+		HentData()
+
+        ' This is set after the first load, so selecting "all clinics" requires the special access
+        ' for deleted or inactive objects.
+        AlleBehOpt.Enabled = OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ViewDeletedOrInactiveObject, OPUS.Main.Permission.SpecialAccess)
+	End Sub
+
+    Private Sub PurringPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        OpenReminder()
+    End Sub
+
+    Private Sub TapPB_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+        Dim intID As Integer
+        Dim lngRow As Integer
+        Dim strDel As String = ""
+
+
+        If DV.CurrentCell Is Nothing Then
+            Exit Sub
+        End If
+
+        If DV.CurrentCell.RowIndex > -1 And Control.ModifierKeys = Keys.Control Then
+            lngRow = DV.CurrentCell.RowIndex
+
+            ' Holding Ctrl while pressing the loss button deletes the selected Betaling row once
+            ' the typed answer matches the literal here. Any other answer does nothing.
+            If InputBox(LoadResString(4443) & vbCrLf & vbCrLf & LoadResString(4444)) = "42" Then
+                strDel = DV.Rows(lngRow).Cells(11).Value.ToString
+                Dim lngDelID As Long
+                ' Only a value that parses as Long is put into the SQL text. If parsing fails
+                ' nothing is deleted, but the grid still reloads.
+                If Long.TryParse(strDel, lngDelID) Then
+                    sqlExecute("Delete from betaling where ID = " & lngDelID, intID, True)
+                End If
+                lngRow = DV.FirstDisplayedScrollingRowIndex
+                HentData()
+                If DV.Rows.Count > 0 Then
+                    DV.FirstDisplayedScrollingRowIndex = lngRow
+                End If
+            End If
+        End If
+    End Sub
+
+    Private Sub mEndreRest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim lngBeltID As Long = DV.Rows(Row).Cells.Item(11).Value.ToString
+        Dim lngNo As Long, curRestBel As Double, newRest As Double, strUserInput As String
+        Dim rs As ADODB.Recordset
+
+        Try
+
+            rs = New ADODB.Recordset
+            rs.Open("Select * From Betaling Where ID=" & lngBeltID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+            If Not rs.EOF Then
+                strUserInput = InputBox(ProjectResources.FAKTBET_ChangeRemainingAmountOnInvoice & vbLf & vbLf & _
+                                        ProjectResources.str4092 & vbLf & vbLf & _
+                                        ProjectResources.str2487 & Val(rs.Fields("ID").Value) * 3)
+
+                ' The code changes daily: the prompt shows ID * 3, and the user must enter ID * 3
+                ' * today's date as an OLE Automation day number. For ID 100 and day number 45000
+                ' that is 300 * 45000 = 13500000. The row ID must also be above zero.
+                If strUserInput = Val(rs.Fields("ID").Value) * 3 * DateValue(VB6.Format(Now, "Short Date")).ToOADate AndAlso lngBeltID > 0 Then
+
+                    lngNo = BNum(rs.Fields("No").Value)
+                    curRestBel = BNum(rs.Fields("RestBel").Value)
+                    newRest = InputBox(String.Format(ProjectResources.FAKTBET_SetNewRemainingAmount, lngNo), ProjectResources.FAKTBET_ChangeRemainingAmount)
+                    ' The remainder is written only when it differs from the stored one, and the
+                    ' grid is reloaded only then.
+                    If IsNumeric(newRest) AndAlso curRestBel <> newRest Then
+                        rs.Fields("RestBel").Value = newRest
+                        rs.Update()
+                        HentData()
+                    End If
+                    rs.Close()
+                End If
+
+            End If
+
+        Catch ex As Exception
+            VisErr("FaktBet, Endre restbeløp")
+            HandleError(ex)
+        End Try
+    End Sub
+
+    Private Sub tabPaymentStatus_SelectedIndexChanged(sender As Object, e As EventArgs)
+        ' The grid is a single control moved between tabs; adding it to the new tab's controls
+        ' takes it off the old tab. The grid is then reloaded for that tab's status.
+        If Not tabPaymentStatus.SelectedTab.Contains(DV) Then
+            tabPaymentStatus.SelectedTab.Controls.Add(DV)
+            HentData()
+        End If
+    End Sub
+
+    Private Function CredicareRollbackActive(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData), settings As DataTable) As Boolean
+        ' A stored rollback setting applies without asking. Otherwise the user decides.
+        If IsRollbackForFeesSet(settings) Then
+            Return True
+        End If
+        Return ReminderQuestion(invoices)
+    End Function
+
+    Private Sub cboClinic_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If Loaded Then HentData()
+    End Sub
+
+    Private Sub RefreshDentalForms(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+        HentData()
+    End Sub
+
+    ''' <summary>
+    ''' RemoveHandler is also done in Closing. Removing a handler that is no longer attached does
+    ''' nothing.
+    ''' </summary>
+    Private Sub InngGiro2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+        RemoveHandler OPUS.Global.OpusGlobal.Instance.RefreshDentalForms, AddressOf RefreshDentalForms
+        OPUS.Global.OpusGlobal.Instance.ElderixMinimizeOpusToTaskBar(IsStartedFromElderix)
+    End Sub
+
+    Private Sub InngGiro2_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+        Dim Cancel As Short = CShort(eventArgs.Cancel)
+
+        ' Kvitt deregistrer events koblet til OpusGlobal
+        RemoveHandler OPUS.Global.OpusGlobal.Instance.RefreshDentalForms, AddressOf RefreshDentalForms
+
+        If GiroRs IsNot Nothing Then
+            If GiroRs.State Then GiroRs.Close()
+            GiroRs = Nothing
+        End If
+
+        ' Other open dental forms are told to refresh because payments may have changed here.
+        OPUS.Global.OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
+
+        eventArgs.Cancel = Cancel
+    End Sub
+
+End Class

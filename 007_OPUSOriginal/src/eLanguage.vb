@@ -1,0 +1,6 @@
+' Written from its callers (frmSplitAmount compares OpusLang with it): the language index under the names the Danish
+' payment split uses, numbered as OpusLang (BusinessLogic.Enums.OpusLanguage: Denmark 2, England 4).
+Friend Enum eLanguage
+    isDansk = 2
+    isEnglish = 4
+End Enum
