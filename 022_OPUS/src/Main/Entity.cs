@@ -683,6 +683,8 @@ namespace OPUS.Main
         OK = 1401,
         AVBRYT = 1402,
         UT001_SREN = 1403,
+        // 007's Resept2 designer ties its buttons to NotSet: no entity (None).
+        NotSet = None,
         // The invoice and payment entities that 007's payment screen (InngGiro2) asks the permissions for; the first
         // commit gives them no value: theirs are new.
         ExportInvoice = 1404,

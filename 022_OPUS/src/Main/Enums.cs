@@ -156,7 +156,16 @@ namespace OPUS.Main
         opCOUNTRY_DK = Denmark,
         Holland = 0x2000000,
         // 007's InngGiro2 reads Norway under this name.
-        NO_Norway = Norway
+        NO_Norway = Norway,
+        // Read by 007's Reseptutskrift (the prescription layouts per country): England and NotDefined are the United
+        // Kingdom and no country; Estonia, Germany, Bosnia and Herzegovina and Wuestenrot have no value in the first
+        // commit: new bits that no OpusBuild flag uses.
+        England = UnitedKingdom,
+        NotDefined = None,
+        Estonia = 0x4000000,
+        Germany = 0x8000000,
+        BosniaAndHerzegovina = 0x10000000,
+        Wuestenrot = 0x20000000
     }
 
     [Serializable]
