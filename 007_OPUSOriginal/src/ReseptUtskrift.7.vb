@@ -10,7 +10,7 @@ Partial Friend Class Reseptutskrift
     ''' Holds the fields of one prescription. Reset puts numbers back to 0, strings to "" and
     ''' Special to False.
     ''' </summary>
-    Private Class PrescrItem
+    Private Partial Class PrescrItem
         Public ID As Integer
         Public Name_Renamed As String
         Public SavedName As String
@@ -94,28 +94,6 @@ Partial Friend Class Reseptutskrift
         End If
     End Sub
 
-    Private Sub cmdEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdEdit.Click
-        ' Editerer resept(er)
-        Dim lngReceiptID As Integer
-        Dim objEdit As Resept2
-
-        ' The ID is read once here, and every step after the dialog uses this saved ID rather than
-        ' the list's current selection.
-        If lstReceipt.SelectedIndex <> -1 Then
-            lngReceiptID = CType(lstReceipt.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem).ItemData
-            ' Items with ItemData 0 or less are not opened for editing.
-            If lngReceiptID > 0 Then
-                objEdit = New Resept2
-                objEdit.ID = lngReceiptID
-                If objEdit.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                    HentData()
-                    NOSetInactiveItem(lngReceiptID)
-                    NOSetDBItem(lngReceiptID)
-                    NORefreshLstRecSel(lngReceiptID)
-                End If
-            End If
-        End If
-    End Sub
 
     ''' <summary>
     ''' Sets the text of every selected-list entry with this ID to LagreSom from the matching

@@ -28,7 +28,7 @@ Partial Friend Class Reseptutskrift
                 ' saves nothing.
                 Select Case scrollMedicament.Value
                     Case 1
-                        If Trim(_prescr1.Name) <> "" Then
+                        If Trim(_prescr1.Name_Renamed) <> "" Then
                             ' Slot 1 is stored as special when it is flagged or a new special
                             ' registration is pending, and PrescrSpecial is then set to True
                             ' regardless of the flag. Slot 2 uses only its own flag.
@@ -46,7 +46,7 @@ Partial Friend Class Reseptutskrift
 
                                 If Not rs.EOF Then
                                     rs.Fields("SavedName").Value = TilNull(_prescr1.SavedName, "")
-                                    rs.Fields("IndeksTekst").Value = TilNull(_prescr1.Name, "")
+                                    rs.Fields("IndeksTekst").Value = TilNull(_prescr1.Name_Renamed, "")
                                     rs.Fields("TekstLinje1").Value = TilNull(_prescr1.Type, "")
                                     rs.Fields("TekstLinje4").Value = TilNull(_prescr1.Description, "")
                                     rs.Fields("TekstLinje5").Value = TilNull(_prescr1.Times, "")
@@ -79,7 +79,7 @@ Partial Friend Class Reseptutskrift
 
                                 If Not rs.EOF Then
                                     rs.Fields("SavedName").Value = TilNull(_prescr1.SavedName, "")
-                                    rs.Fields("IndeksTekst").Value = TilNull(_prescr1.Name, "")
+                                    rs.Fields("IndeksTekst").Value = TilNull(_prescr1.Name_Renamed, "")
                                     rs.Fields("TekstLinje1").Value = TilNull(_prescr1.Type, "")
                                     rs.Fields("TekstLinje2").Value = TilNull(_prescr1.Strength, "")
                                     rs.Fields("TekstLinje3").Value = TilNull(_prescr1.Amount, "")
@@ -96,7 +96,7 @@ Partial Friend Class Reseptutskrift
                             End If
                         End If
                     Case 2
-                        If Trim(_prescr2.Name) <> "" Then
+                        If Trim(_prescr2.Name_Renamed) <> "" Then
                             If _prescr2.Special Then
                                 rs = New ADODB.Recordset
                                 rs.Open("SELECT * FROM Utskrifter WHERE ID = " & _prescr2.ID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
@@ -107,7 +107,7 @@ Partial Friend Class Reseptutskrift
 
                                 If Not rs.EOF Then
                                     rs.Fields("SavedName").Value = TilNull(_prescr2.SavedName, "")
-                                    rs.Fields("IndeksTekst").Value = TilNull(_prescr2.Name, "")
+                                    rs.Fields("IndeksTekst").Value = TilNull(_prescr2.Name_Renamed, "")
                                     rs.Fields("TekstLinje1").Value = TilNull(_prescr2.Type, "")
                                     rs.Fields("TekstLinje2").Value = TilNull(_prescr2.Strength, "")
                                     rs.Fields("TekstLinje3").Value = TilNull(_prescr2.Amount, "")
@@ -136,7 +136,7 @@ Partial Friend Class Reseptutskrift
 
                                 If Not rs.EOF Then
                                     rs.Fields("SavedName").Value = TilNull(_prescr2.SavedName, "")
-                                    rs.Fields("IndeksTekst").Value = TilNull(_prescr2.Name, "")
+                                    rs.Fields("IndeksTekst").Value = TilNull(_prescr2.Name_Renamed, "")
                                     rs.Fields("TekstLinje1").Value = TilNull(_prescr2.Type, "")
                                     rs.Fields("TekstLinje2").Value = TilNull(_prescr2.Strength, "")
                                     rs.Fields("TekstLinje3").Value = TilNull(_prescr2.Amount, "")
@@ -170,7 +170,7 @@ Partial Friend Class Reseptutskrift
             Case OpusCountry.Sweden
                 ' A blank or whitespace-only name leaves slot 1 unsaved and adds nothing to the
                 ' list.
-                If Trim(_prescr1.Name) <> "" Then
+                If Trim(_prescr1.Name_Renamed) <> "" Then
                     rs = New ADODB.Recordset
                     rs.Open("SELECT * FROM Utskrifter WHERE ID = " & _prescr1.ID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -180,7 +180,7 @@ Partial Friend Class Reseptutskrift
 
                     If Not rs.EOF Then
                         rs.Fields("SavedName").Value = TilNull(_prescr1.SavedName, "")
-                        rs.Fields("IndeksTekst").Value = TilNull(_prescr1.Name, "")
+                        rs.Fields("IndeksTekst").Value = TilNull(_prescr1.Name_Renamed, "")
                         rs.Fields("TekstLinje1").Value = TilNull(_prescr1.PatWeight, "")
                         rs.Fields("TekstLinje4").Value = TilNull(_prescr1.SFText, "")
                         rs.Fields("TekstLinje5").Value = TilNull(_prescr1.Description, "")
@@ -208,7 +208,7 @@ Partial Friend Class Reseptutskrift
                     End If
                 End If
             Case OpusCountry.Norway
-                If Trim(_prescr1.Name) <> "" Then
+                If Trim(_prescr1.Name_Renamed) <> "" Then
                     rs = New ADODB.Recordset
                     rs.Open("SELECT * FROM Utskrifter WHERE ID = " & _prescr1.ID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -218,7 +218,7 @@ Partial Friend Class Reseptutskrift
 
                     If Not rs.EOF Then
                         rs.Fields("SavedName").Value = TilNull(_prescr1.SavedName, "")
-                        rs.Fields("IndeksTekst").Value = TilNull(_prescr1.Name, "")
+                        rs.Fields("IndeksTekst").Value = TilNull(_prescr1.Name_Renamed, "")
                         rs.Fields("TekstLinje1").Value = TilNull(_prescr1.Type, "")
                         rs.Fields("TekstLinje2").Value = TilNull(_prescr1.Strength, "")
                         rs.Fields("TekstLinje3").Value = TilNull(_prescr1.Amount, "")
@@ -242,7 +242,7 @@ Partial Friend Class Reseptutskrift
 
                 ' Slot 2 is checked on its own, so either slot alone, or both, can be saved in one
                 ' call.
-                If Trim(_prescr2.Name) <> "" Then
+                If Trim(_prescr2.Name_Renamed) <> "" Then
                     rs = New ADODB.Recordset
                     rs.Open("SELECT * FROM Utskrifter WHERE ID = " & _prescr2.ID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -252,7 +252,7 @@ Partial Friend Class Reseptutskrift
 
                     If Not rs.EOF Then
                         rs.Fields("SavedName").Value = TilNull(_prescr2.SavedName, "")
-                        rs.Fields("IndeksTekst").Value = TilNull(_prescr2.Name, "")
+                        rs.Fields("IndeksTekst").Value = TilNull(_prescr2.Name_Renamed, "")
                         rs.Fields("TekstLinje1").Value = TilNull(_prescr2.Type, "")
                         rs.Fields("TekstLinje2").Value = TilNull(_prescr2.Strength, "")
                         rs.Fields("TekstLinje3").Value = TilNull(_prescr2.Amount, "")
