@@ -34,21 +34,7 @@ Partial Friend Class Kostnadsoverslag
     Private selectedATBAmount As Integer
 
 #End Region
-#Region "Queries"
-    ''' <summary>
-    ''' Callers append their own conditions after the trailing space. The left join keeps journal
-    ''' rows with no matching reference price, and their reference columns come back as NULL.
-    ''' KodeSortOrder is 0 for Kode 1402 or 21000 and 1 for every other code. Casting Tekst to
-    ''' varchar(8000) lets DISTINCT compare it, and any text beyond 8000 characters is cut off.
-    ''' </summary>
-    Private Const SwedishCostCalculationQuery1 As String = _
-       "SELECT DISTINCT SeReferencePriceList.DiagnosisName, FKHon AS ReferencePrice, InsuranceSystem, ID," & _
-       "TVR99,Kode, case when (Kode= 1402 or Kode = 21000) then 0 else 1 end as KodeSortOrder, RefHon, OrgKode, CodeX, Fordeling," & _
-       "Debitering,FKHon,FKHon1,FKHon2,ForhojdErs,TakstID,TakstIDText,Tann,FL1,FL2,FL3,FL4,FL5,Takst,TidsDebTid," & _
-       "Cast(Tekst as varchar(8000)) as Tekst,UtskTekst,RefHon,Hon,Dato,SUBID, MvaSats, Status " & _
-       "From Journal left join SeReferencePricelist on SeReferencePriceList.DiagnosisCode = Journal.DiagnosisCode " & _
-       "AND SeReferencePriceList.TreatmentCode = Journal.TakstID AND SeReferencePriceList.PriceList_GUID = Journal.InsuranceList_GUID "
-#End Region
+' The query SwedishCostCalculationQuery1 stands once, in Kostnadsoverslag.vb (the same text stood here too).
 
     ''' <summary>
     ''' The designer components are released only on an explicit Dispose, when Disposing is True.
