@@ -17,7 +17,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
         void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
         void OpenInvoice(bool plannedTreatment);
-        System.Windows.Forms.Form GetPaymentForm(ref OPUS.BusinessLogic.Entities.PayTerminal oPT, string elderixFunction, System.Collections.Generic.List<int> v8Ids, string elderixParameter);
         System.Windows.Forms.Form GetOutstandingSurvey(bool isStartedFromElderix);
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         System.Windows.Forms.Form GetPatientSurveyForm();
@@ -39,7 +38,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetDentalRecordStatForm(bool isStartedFromElderix = false);
         System.Windows.Forms.Form OpenDentalRecord(System.Drawing.Size mdiParentClientSize);
         void DeleteRowFromRecord();
-        System.Windows.Forms.Form GetPrescriptionForm();
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         bool OKToOpenBalance(short loadType);

@@ -64,6 +64,8 @@ namespace OPUS.Data.Main
         Clinic = 57,
         TPFK = 58,
         PersonActor = 59,
-        FK65ActorID = 60
+        FK65ActorID = 60,
+        // 007's Service asks CheckIfActorIsSelected for the selected patient under this short name: the customer.
+        cust = Customer
     }
 }
