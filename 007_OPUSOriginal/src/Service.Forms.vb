@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Service.vb; they wait for the forms/reports Avtrykk, CfgSkolekrets, FKassen, InngGiro2, Journal, Notatblokk, RPTRegn, Reseptutskrift, Utestående, frmAbonn, frmAnnouncementSearch, frmCfgAccLink, frmCfgBehJr, frmDefTrygd, frmDigitalNorrador, frmFritekstjournal, frmHenvList, frmOmsetn, frmOmsetn2, frmOpJour, frmPasientStat, frmPaymentView, frmRptFDoctorCert2, frmRptTHD, frmSelect, frmSnomedToothHealthStatus, frmTVR, frmTannlanradex, frmTimepriser, frmUtskriftFakturor, frmVelgKrets, frm_BehGrupper, frm_rptTekster, rptTilbud (issues 14, 15); members of left-out code AdminAuditDB, CDR, Dimaxis, GetByAccountingID, GetCompensationSumTVR2008, LoadGlbXRayLinks, OKToOpenBalance, PrintReport, QueryAuditDB, RollBackTVR, SendMessage, SieXML, SkrivNoSamleregning, SkrivNoSamleregning08, SkrivNoSamleregning09, SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema, SkrivNoTrygdSkjema08, SkrivNoTrygdSkjema09, SkrivNoTrygdSoknadStonadBidrag, SkrivNoTrygdSoknadYrkesskade, StartBetaling, StartCustomLink, StartDGXL, StartDenTool ...; what stands nowhere: Balanse.
+' Left out: members moved unchanged out of Service.vb; they wait for the forms/reports Avtrykk, CfgSkolekrets, FKassen, Journal, Notatblokk, RPTRegn, Utestående, frmAbonn, frmAnnouncementSearch, frmCfgAccLink, frmCfgBehJr, frmDefTrygd, frmDigitalNorrador, frmFritekstjournal, frmHenvList, frmOmsetn, frmOmsetn2, frmOpJour, frmPasientStat, frmPaymentView, frmRptFDoctorCert2, frmRptTHD, frmSelect, frmSnomedToothHealthStatus, frmTVR, frmTannlanradex, frmTimepriser, frmUtskriftFakturor, frmVelgKrets, frm_BehGrupper, frm_rptTekster, rptTilbud (issues 14, 15); members of left-out code AdminAuditDB, CDR, Dimaxis, GetByAccountingID, GetCompensationSumTVR2008, LoadGlbXRayLinks, OKToOpenBalance, PrintReport, QueryAuditDB, RollBackTVR, SendMessage, SieXML, SkrivNoSamleregning, SkrivNoSamleregning08, SkrivNoSamleregning09, SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema, SkrivNoTrygdSkjema08, SkrivNoTrygdSkjema09, SkrivNoTrygdSoknadStonadBidrag, SkrivNoTrygdSoknadYrkesskade, StartBetaling, StartCustomLink, StartDGXL, StartDenTool ...; what stands nowhere: Balanse.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
@@ -378,18 +378,6 @@ ErrorHandler:
 
     End Sub
 
-    Function GetPrescriptionForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPrescriptionForm
-        Try
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-                Return New Reseptutskrift
-            Else
-                Return Nothing
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
     ''' <summary>
     ''' Returns Nothing when no patient is selected. Otherwise it returns the shared Journal
@@ -521,22 +509,6 @@ ErrorHandler:
         End Try
     End Function
 
-    ''' <summary>
-    ''' The terminal is stored in the shared objPayTerminal before the form is built, so it is in
-    ''' place before the form exists. The Elderix values are handed over unchanged.
-    ''' </summary>
-    Function GetPaymentForm(ByRef oPT As BusinessLogic.Entities.PayTerminal, _
-                     ByVal elderixFunction As String, _
-                     ByVal v8Ids As Generic.List(Of Integer), _
-                     ByVal elderixParameter As String) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPaymentForm
-        Try
-            objPayTerminal = oPT
-            Return New InngGiro2 With {.ElderixFunction = elderixFunction, .ElderixIds = v8Ids, .ElderixParameter = elderixParameter}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
     Public Function GetPaymentSurveyForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPaymentSurveyForm
         Try
