@@ -46,7 +46,9 @@ namespace OPUS.UI.General
 		CboString = General, GeneralTextFields = General, Region = General, ValidateFieldType = General,
 		// The names 007's form designers pass (PurrEnkeltGebyr, frmAbonn ...); likewise General.
 		CurrencyField = General, CHAR = General, Constant = General, RTFText = General, Alphanummeric = General, FDecimal = General,
-		DEFAULT = General
+		DEFAULT = General,
+		// BetAvt's amount boxes: a number field (the Number rule).
+		NumberT = Number
 	}
 
 	/// <summary>

@@ -697,6 +697,8 @@ namespace OPUS.Main
         ViewInvoices = 1411,
         ViewPastTreatment = 1412,
         Økonomi_Fakturering_Fakturaer_Rollbacks = 1413,
+        // The payment entity 007's instalment agreement (BetAvt) ties its buttons to; new.
+        Betaling = 1414,
         // Written from 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the
         // others are entities that 070 does not register; the first commit gives them no value: theirs are new.
         NotDefined = None,

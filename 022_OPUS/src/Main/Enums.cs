@@ -388,6 +388,8 @@ namespace OPUS.Main
         RootAccess = FullControl,
         ListAndPreview = View,
         SpecialAccess = Yes,
+        // 007's BetAvt designer asks Insert: the right to create.
+        Insert = Create,
         // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
         New = Create,
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
