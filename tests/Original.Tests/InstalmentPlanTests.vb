@@ -1,0 +1,42 @@
+Imports System.Reflection
+Imports OPUS.Original
+Imports Xunit
+
+' The instalment agreement window (BetAvt, opened from the payment screen) splits an amount into terms with interest.
+Public Class InstalmentPlanTests
+
+    Private Shared Sub CallPrivate(form As Object, name As String)
+        form.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, Nothing)
+    End Sub
+
+    <Fact>
+    Public Sub AmountIsSplitIntoWholeTermsWithTheRestOnTheLast()
+        Using f As New BetAvt()
+            ' The real grid reads its nine columns from its saved layout (PropBag); the grid stand-in gets them here.
+            For i As Integer = 0 To 8
+                f.TDBGrid.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn())
+            Next
+            CallPrivate(f, "IniTDbGrid")
+            f.Forfall1.Value = New Date(2026, 1, 15)
+            f.txtBetAvtGebyr.Text = "0"
+            f.RentesatsT.Text = "12"
+            f.TermingebyrT.Text = "0"
+            f.AntAvdragT.Text = "3"
+            f.AvdrHyppighetT.Text = "12"
+            f.MndForfDatoT.Text = "15"
+            f.tAvtBel.Text = "1000"
+            CallPrivate(f, "Settgrid")
+
+            ' Principal (column 3): 333, 333 and the rest 334; interest (column 4) on the straight-line balance.
+            Assert.Equal(333.0, CDbl(f.TDBGrid(0, 3)))
+            Assert.Equal(333.0, CDbl(f.TDBGrid(1, 3)))
+            Assert.Equal(334.0, CDbl(f.TDBGrid(2, 3)))
+            Assert.Equal(10.0, CDbl(f.TDBGrid(0, 4)))
+            Assert.Equal(6.67, CDbl(f.TDBGrid(1, 4)))
+            Assert.Equal(3.33, CDbl(f.TDBGrid(2, 4)))
+            ' Term amount (column 7) = fee + principal + interest.
+            Assert.Equal(343.0, CDbl(f.TDBGrid(0, 7)))
+        End Using
+    End Sub
+
+End Class
