@@ -678,6 +678,27 @@ namespace OPUS.Main
         frameRunMain = 663,
         frmPatientCountyJournal = 664,
         MainForm = 665,
+        // The OK/cancel buttons and insurance-office screen entities that 007's form designers tie their controls to
+        // (PurreGebyr, frmTrygdRef); neither the first commit's seed nor 070 registers them: theirs are new.
+        OK = 1401,
+        AVBRYT = 1402,
+        UT001_SREN = 1403,
+        // 007's Resept2 designer ties its buttons to NotSet: no entity (None).
+        NotSet = None,
+        // The invoice and payment entities that 007's payment screen (InngGiro2) asks the permissions for; the first
+        // commit gives them no value: theirs are new.
+        ExportInvoice = 1404,
+        AdministerInvoice = 1405,
+        Fakturaer_Åpne_Regninger = 1406,
+        Receipt = 1407,
+        ExportInvoiceToExcel = 1408,
+        InvoiceExternal = 1409,
+        ViewDeletedOrInactiveObject = 1410,
+        ViewInvoices = 1411,
+        ViewPastTreatment = 1412,
+        Økonomi_Fakturering_Fakturaer_Rollbacks = 1413,
+        // The payment entity 007's instalment agreement (BetAvt) ties its buttons to; new.
+        Betaling = 1414,
         // Written from 067 (ButtonPanel, ctrlAddRemoveLists, PivotUserControl): NotDefined is no entity (None); the
         // others are entities that 070 does not register; the first commit gives them no value: theirs are new.
         NotDefined = None,

@@ -154,7 +154,18 @@ namespace OPUS.Main
         // (language code 4 in UpgradeSupport.OpusLang) has no value in the first commit: new bit.
         Sverige = Sweden,
         opCOUNTRY_DK = Denmark,
-        Holland = 0x2000000
+        Holland = 0x2000000,
+        // 007's InngGiro2 reads Norway under this name.
+        NO_Norway = Norway,
+        // Read by 007's Reseptutskrift (the prescription layouts per country): England and NotDefined are the United
+        // Kingdom and no country; Estonia, Germany, Bosnia and Herzegovina and Wuestenrot have no value in the first
+        // commit: new bits that no OpusBuild flag uses.
+        England = UnitedKingdom,
+        NotDefined = None,
+        Estonia = 0x4000000,
+        Germany = 0x8000000,
+        BosniaAndHerzegovina = 0x10000000,
+        Wuestenrot = 0x20000000
     }
 
     [Serializable]
@@ -224,7 +235,12 @@ namespace OPUS.Main
         ConnectOpus = 128,
         Practica = 32,
         // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
-        OrdinationDoctor = 64
+        OrdinationDoctor = 64,
+        // Minor types that 007's forms (InngGiro2, Kostnadsoverslag) ask for; no value in the first commit: new bits.
+        Kredittinformasjon = 256,
+        RomeService = 512,
+        CareSystemAdmin = 1024,
+        Tandlakarnas = 2048
     }
 
     [Serializable]
@@ -357,6 +373,23 @@ namespace OPUS.Main
         // Written from 056's frmOPUS SetPermissions (and 032, 018, 055): Edit is the right to modify; Print is a right of its own, an unused bit, new.
         Edit = Modify,
         Print = -32768, // the top bit of the short
+        // 007's FKassen designer ties five panels to Hide; no bit is left and the first commit gives it no value:
+        // it asks no right (NotSet), so the panels stay as the designer made them.
+        Hide = NotSet,
+        // The rights 007's payment screen (InngGiro2) asks for under other names: the Norwegian Lese/Endre/Administrere
+        // are Read/Modify/Admin; ReadAccess, Owner, GrantedAll, RootAccess and ListAndPreview are Read, Own, All,
+        // FullControl and View; SpecialAccess is the single right of an execute-type entity, Yes (as Execute).
+        Lese = Read,
+        Endre = Modify,
+        Administrere = Admin,
+        ReadAccess = Read,
+        Owner = Own,
+        GrantedAll = All,
+        RootAccess = FullControl,
+        ListAndPreview = View,
+        SpecialAccess = Yes,
+        // 007's BetAvt designer asks Insert: the right to create.
+        Insert = Create,
         // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
         New = Create,
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
