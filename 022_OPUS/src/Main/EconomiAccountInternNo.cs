@@ -61,6 +61,12 @@ namespace OPUS.Main
         PG = 54,
         Valutakonto = 55,
         PRINO = 56,
-        Bosparmedel = 57
+        Bosparmedel = 57,
+        // 007's clsAccounts checks that the accounts of the Bellaren and SIE economies exist (cash shortfall, means of
+        // payment, credit and incoming-payment accounts); they stand nowhere; values new.
+        GiroAvgang = 58,
+        KasseAutomater = 59,
+        Fordringer = 60,
+        Betalinger = 61
     }
 }

@@ -700,6 +700,10 @@ namespace OPUS.Main
         SRE = 680,
         KasseDagbok = 681,
         ECONLICENSE = 682,
-        ECONLICENSEORGANISATION = 683
+        ECONLICENSEORGANISATION = 683,
+        // 007's clsAccounts/clsAccountItem ask these licence-type entities whether the Brilato account defaults apply
+        // (Utskrift with Kassajournal, ERTEAM with EconomyTypeBrilato); the first commit gives them no value: new.
+        Utskrift = 700,
+        ERTEAM = 701
     }
 }

@@ -11,6 +11,11 @@ namespace OPUS.BusinessLogic.Enums
         SENT_TO_INKASSO = 5,
         INVOICE_NOT_HANDLED_IN_OPUS = 6,
         EXPORT_AT_SPECIFIC_DATE = 7,
-        ALL = 8
+        ALL = 8,
+        // 007's modFaktura (invoice export checks): an exported invoice is Exported under another name; the final export
+        // status and the mixed status of a batch stand nowhere: values new.
+        ExportInvoice = Exported,
+        FinalExportInvoice = 9,
+        Invoice = 10
     }
 }

@@ -253,6 +253,9 @@ namespace OPUS.Data.Main
                 Columns.Add("Active", typeof(bool));
                 Columns.Add("ActiveLicense", typeof(bool));
                 Columns.Add("Colour", typeof(int));
+                // 007's svensk.3 (StartDGXL) reads the names of the employee; the stored procedure SelectMainDataControlFiller returns them.
+                Columns.Add("FirstName", typeof(string));
+                Columns.Add("LastName", typeof(string));
             }
 
             public EmployeeRow this[int index]
@@ -342,6 +345,18 @@ namespace OPUS.Data.Main
             {
                 get { return (bool)this["ActiveLicense"]; }
                 set { this["ActiveLicense"] = value; }
+            }
+
+            public string FirstName
+            {
+                get { return (string)this["FirstName"]; }
+                set { this["FirstName"] = value; }
+            }
+
+            public string LastName
+            {
+                get { return (string)this["LastName"]; }
+                set { this["LastName"] = value; }
             }
 
             public int Colour
