@@ -702,6 +702,7 @@ namespace OPUS.Main
             this.mnuOpusEconomy.Size = new System.Drawing.Size(248, 22);
             this.mnuOpusEconomy.Text = "OpusEconomy";
             this.mnuOpusEconomy.Visible = false;
+            this.mnuOpusEconomy.Click += new System.EventHandler(this.mnuOpusEconomy_Click);
             // mnuClaimFK_FK65Plus_Patient
             this.mnuClaimFK_FK65Plus_Patient.Name = "mnuClaimFK_FK65Plus_Patient";
             this.mnuClaimFK_FK65Plus_Patient.Size = new System.Drawing.Size(248, 22);

@@ -69,8 +69,6 @@ namespace OPUS.Main
             this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // line 728
             this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
-            // line 734
-            this.mnuOpusEconomy.Click += new System.EventHandler(this.mnuOpusEconomy_Click);
             // line 740
             this.mnuClaimFK_FK65Plus_Patient.Click += new System.EventHandler(this.mnuClaimFK_FK65Plus_Patient_Click);
             // line 746

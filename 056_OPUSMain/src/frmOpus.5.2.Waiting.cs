@@ -427,12 +427,6 @@ namespace OPUS.Main
 
         }
 
-        // waits for: The name 'OpenOpusEconomy' does not exist in the current context
-        private void mnuOpusEconomy_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenOpusEconomy(false);
-        }
-
         // waits for: The name 'AnnouncementType' does not exist in the current context
         private void mnuAnnouncement_Click(object sender, EventArgs e)
         {

@@ -514,5 +514,10 @@ namespace OPUS.Main
             OpenArrivalRegister(sender, e, 1);
         }
 
+        private void mnuOpusEconomy_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenOpusEconomy(false);
+        }
+
     }
 }
