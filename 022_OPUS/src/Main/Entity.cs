@@ -694,16 +694,16 @@ namespace OPUS.Main
         // 008's OpusAddress ties its address buttons to this entity; neither the first commit's seed nor 070's upgrade
         // steps register it: new.
         ctMasterScreenBatch = 674,
+        // 007's clsAccounts/clsAccountItem ask these licence-type entities whether the Brilato account defaults apply
+        // (Utskrift with Kassajournal, ERTEAM with EconomyTypeBrilato); the first commit gives them no value: new.
+        Utskrift = 700,
+        ERTEAM = 701,
         // Entities that 007's UpgradeSupport asks the permissions for (OCR payment files, SRE, the cash day-book, the
         // economy licence per business and per organisation); the first commit gives them no value: theirs are new.
         OCR = 679,
         SRE = 680,
         KasseDagbok = 681,
         ECONLICENSE = 682,
-        ECONLICENSEORGANISATION = 683,
-        // 007's clsAccounts/clsAccountItem ask these licence-type entities whether the Brilato account defaults apply
-        // (Utskrift with Kassajournal, ERTEAM with EconomyTypeBrilato); the first commit gives them no value: new.
-        Utskrift = 700,
-        ERTEAM = 701
+        ECONLICENSEORGANISATION = 683
     }
 }

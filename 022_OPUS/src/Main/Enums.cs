@@ -220,16 +220,16 @@ namespace OPUS.Main
         // unused bit, new.
         UniversityApp = University,
         SkuespillerEngine = 16,
-        // Minor types that 049's Application.Utg2 asks for; no value in the first commit: new bits.
-        ConnectOpus = 128,
-        Practica = 32,
-        // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
-        OrdinationDoctor = 64,
         // Minor types that 007 asks for (clsAccounts: Nimi; modAReports: Opus_T; modFaktura's F-tax text: Business);
         // no value in the first commit: new bits.
         Nimi = 256,
         Opus_T = 512,
-        Business = 1024
+        Business = 1024,
+        // Minor types that 049's Application.Utg2 asks for; no value in the first commit: new bits.
+        ConnectOpus = 128,
+        Practica = 32,
+        // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
+        OrdinationDoctor = 64
     }
 
     [Serializable]
@@ -366,12 +366,12 @@ namespace OPUS.Main
         New = Create,
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
         Update = Modify,
-        // 007's UpgradeSupport asks for the write right under its Norwegian name.
-        SKRIVE = WRITE,
         // 007's clsAccounts/clsAccountItem ask licence-type entities for these rights the way UpgradeSupport asks its
         // licence entities for SKRIVE (every bit of the short is taken): the write right under other names.
         Kassajournal = WRITE,
-        EconomyTypeBrilato = WRITE
+        EconomyTypeBrilato = WRITE,
+        // 007's UpgradeSupport asks for the write right under its Norwegian name.
+        SKRIVE = WRITE
     }
 
     [Serializable]

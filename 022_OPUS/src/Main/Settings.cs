@@ -127,6 +127,9 @@ namespace OPUS.Main
         ParodToothHistoryTextColour = 36,
         ParodVisDialog = 37,
         ParodPreDefShow = 38,
+        // 007's BPerios gives an examination without a stored type the configured default type; the first commit gives
+        // it no value: new.
+        opParodType = 65,
         Port = 39,
         Number = 40,
         ComPayHospital = 41,
