@@ -243,6 +243,20 @@ Option Explicit On
         End Get
     End Property
 
+    ' Written from the callers (BPerios.CopyLatestRegistration reads a tooth as Item, BPerios.SaveData as Perios): the
+    ' default property Tooth under the names they use.
+    Public ReadOnly Property Item(ByVal vntIndexKey As Object) As BTooth
+        Get
+            Item = Tooth(vntIndexKey)
+        End Get
+    End Property
+
+    Public ReadOnly Property Perios(ByVal vntIndexKey As Object) As BTooth
+        Get
+            Perios = Tooth(vntIndexKey)
+        End Get
+    End Property
+
     ''' <summary>
     ''' Returns mCol itself, so items added or removed through it change this object.
     ''' </summary>

@@ -7,7 +7,7 @@ Partial Public Class BPerios
     ''' no Case returns Nothing. On an error, ClassError is called and the text built so far is
     ''' returned.
     ''' </summary>
-    Private Function ConvPerioValue(ByVal intType As Short, ByVal strValues As Object) As String
+    Private Function ConvPerioValue(ByVal intType As Short, ByVal ParamArray strValues() As Object) As String
         ' ***************************************************************************************
         ' Rutine  : ConvPerioValue
         ' Oppgave : Konvertere en strengverdi til form som kan settes inn i kolonner feks 5A(1)

@@ -87,6 +87,13 @@ ErrHandler:
         End Get
     End Property
 
+    ' Written from the callers (BPerios.3, .4, .7 read an examination as Item): the default property Perio under that name.
+    Public ReadOnly Property Item(ByVal vntIndexKey As Object) As BPerio
+        Get
+            Item = Perio(vntIndexKey)
+        End Get
+    End Property
+
 
     Public ReadOnly Property Count() As Integer
         Get

@@ -182,6 +182,14 @@ PROC_ERR:
         End Set
         '#####################################################
     End Property
+
+    ' Written from the caller (BPerios.PickOutDeepestValue reads a surface's pocket depth as Surface): the default
+    ' property PerioPocket under that name.
+    Public ReadOnly Property Surface(ByVal opEnumSurface As EnumSurface) As String
+        Get
+            Surface = PerioPocket(opEnumSurface)
+        End Get
+    End Property
     '#####################################################
 
     '#####################################################
