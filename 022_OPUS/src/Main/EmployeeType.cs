@@ -15,6 +15,8 @@ namespace OPUS.Main
         Student = 10,
         DentalNurse = 11,
         Receptionist = 12,
-        Administrator = 13
+        Administrator = 13,
+        // 007's modFinsk asks for the hygienist under this name: DentalHygienist.
+        Hygienist = DentalHygienist
     }
 }

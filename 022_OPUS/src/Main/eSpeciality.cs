@@ -16,7 +16,17 @@ namespace OPUS.Main
 		Periodontics = 8,
 		Cariology = 16,
 		Radiology = 32,
-		Endodontics = 64
+		Endodontics = 64,
+		// 007's modFinsk (Finnish specialist rates) names the specialities as the Finnish licence does: maxillofacial
+		// surgery is OralSurgery and orthodontics Orthodontics under other names; oral medicine, paedodontics,
+		// physiotherapy, prosthodontics and implantology stand nowhere: new bits.
+		eMaxfac = OralSurgery,
+		eOrt = Orthodontics,
+		eOral = 128,
+		ePedaodonti = 256,
+		eFysioterapeut = 512,
+		eProthodonti = 1024,
+		eImplantat = 2048
 
 	};
 }
