@@ -168,7 +168,7 @@ Module CliniView
         ' The program starts with its own folder as the working directory, and the application
         ' path is restored afterwards.
         SetCurrentDirectory(sPath)
-        WinExec(strPath, WinStyle.NormalFocus)
+        WinExec(strPath, AppWinStyle.NormalFocus)
         If SetCurrentDirectory(VB6.GetPath) = 2 Then
             OPUS.UI.General.UserMessage.ShowError("Kunne ikke starte CliniView, kontroller innstillingene for Digital norrador")
             Return 0

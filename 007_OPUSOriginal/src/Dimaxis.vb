@@ -612,13 +612,13 @@ LinkDxNoStartErrHandler:
         Dim Imax As Single
 
         StartDate = Today
-        Imin = CSng(Timer + Seconds)
+        Imin = CSng(DateAndTime.Timer + Seconds)
         Imax = Imin - 24 * 60 * 60
         ' Timer counts seconds since midnight. Imax covers a wait that crosses midnight: started
         ' at 86399.5 with Seconds = 1, Imin is 86400.5 and Imax is 0.5, so after midnight the loop
         ' runs until Timer reaches 0.5 on the next day. DoEvents keeps the UI responsive while
         ' waiting.
-        While (Timer < Imin And Today = StartDate) Or (Timer < Imax And Today = StartDate.AddDays(1))
+        While (DateAndTime.Timer < Imin And Today = StartDate) Or (DateAndTime.Timer < Imax And Today = StartDate.AddDays(1))
             Application.DoEvents()
         End While
     End Sub

@@ -1,7 +1,9 @@
 Option Strict Off
 Option Explicit On
-' Written from its caller (modAReports.GenerateReportTextQuery compares UpgradeSupport.OpusLang with it): the values
-' are the language indexes OpusLang gives (Denmark 0, Norway 1, Sweden 2, Finland 3, Holland 4, every other country 5).
+' Written from their callers, which compare UpgradeSupport.OpusLang with them: the values are the language indexes
+' OpusLang gives (Denmark 0, Norway 1, Sweden 2, Finland 3, Holland 4, every other country 5, "uk").
+
+' modAReports.GenerateReportTextQuery: all languages is the index of every other country.
 Friend Enum OpusLanguages As Short
     Danish = 0
     Norwegian = 1
@@ -9,4 +11,19 @@ Friend Enum OpusLanguages As Short
     Finnish = 3
     Dutch = 4
     AllLanguages = 5
+End Enum
+
+' Sidexis.SendMessage.
+Friend Enum LanguageCode As Short
+    Norsk = 1
+End Enum
+
+' PASIENT (gender and personal number by language). This version's OpusLang gives Iceland no index of its own (it is
+' among every other country, 5): IS is new, so the Icelandic branch waits for such an index.
+Friend Enum RallavikLangType As Short
+    DK = 0
+    NO = 1
+    SE = 2
+    FI = 3
+    [IS] = 6
 End Enum

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFinsk.vb; they wait for the forms/reports Journal, Sv127Report, rptFDoctorCertificate, rptFDoctorCertificate2, rptFiKelaSV126, rptFiKelaSV126_1015, rptFiKelaSV127, rptFiKelaSV127_0117, rptFiKelaSV3SHS, rptFiKelaSV3SHS_1015 (issues 14, 15); members of left-out code CreateFinnishSSN, FromDateToUseKelaReportVersion0117, FromDateToUseKelaReportVersion1015, PrintInvoice, PrintReport, SettX, modFinsk; what stands nowhere: Day, EArchiveFunctions, rptFiSV3_1015.
+' Left out: members moved unchanged out of modFinsk.vb; they wait for the forms/reports Journal, Sv127Report, rptFDoctorCertificate, rptFDoctorCertificate2, rptFiKelaSV126, rptFiKelaSV126_1015, rptFiKelaSV127, rptFiKelaSV127_0117, rptFiKelaSV3SHS, rptFiKelaSV3SHS_1015 (issues 14, 15); members of left-out code clsKelaTVR.PrintKela (clsKelaTVR.Forms.vb), CreateFinnishSSN, FromDateToUseKelaReportVersion0117, FromDateToUseKelaReportVersion1015, PrintInvoice, PrintReport, SettX, modFinsk; what stands nowhere: Day, EArchiveFunctions, rptFiSV3_1015.
 Imports ADODB
 Imports DataDynamics.ActiveReports
 Imports Rallavik.UI.ExtendedTreeView
@@ -328,6 +328,58 @@ ErrHandler:
         Exit Sub
 ErrHandler:
         ErrMod.VisErr("FiPrintAll")
+        Err.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Prints one KELA form for each Kode 32000 row that shares a TVRID with a non-22000 row of
+    ''' invoice lngFaktID. Errors are shown and then cleared, so the caller does not see them.
+    ''' </summary>
+    Sub FIKelaPrintAll(ByRef lngFaktID As Integer)
+        Dim lngRID As Integer
+        Dim lngBID As Integer
+        Dim sSQL As String
+        Dim rs As Recordset
+        Dim lngCID As Integer
+        Dim lngKelaID As Integer
+        Dim strMsg As String
+        Dim bPrintSwedish As Boolean
+        Dim kelaform As clsKelaTVR
+        On Error GoTo ErrHandler
+
+        lngCID = pubCID
+
+        ' LCID 1053 is Swedish (Sweden) and 2077 is Swedish (Finland). Any other UI culture leaves
+        ' PrintInSwedish False.
+        If System.Threading.Thread.CurrentThread.CurrentUICulture.LCID = 1053 Or System.Threading.Thread.CurrentThread.CurrentUICulture.LCID = 2077 Then
+            bPrintSwedish = True
+        End If
+
+        sSQL = "SELECT J.BID AS BID, J.RID AS RID, J.TVRID AS TVRID" & " FROM Journal AS J" & " LEFT JOIN Journal as J2 ON J.TVRID = J2.TVRID" & " WHERE J2.FaktID = " & lngFaktID & " AND J2.KODE <> " & CStr(22000) & " AND J.Kode = " & CStr(32000)
+
+        rs = New Recordset
+        rs.CursorLocation = CursorLocationEnum.adUseClient
+        rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
+        Do While Not rs.EOF
+            If Not IsDBNull(rs.Fields("TVRID").Value) Then
+                ' The worker is reloaded for each row because rows can belong to different workers
+                ' and clinics.
+                WkrPrint.IniWorker(rs.Fields("BID").Value, rs.Fields("RID").Value)
+                kelaform = New clsKelaTVR()
+                kelaform.PrintInSwedish = bPrintSwedish
+                kelaform.KelaID = rs.Fields("TVRID").Value
+                kelaform.OpenKela(rs.Fields("TVRID").Value)
+                kelaform.PrintKela()
+            End If
+
+            rs.MoveNext()
+        Loop
+
+        rs.Close()
+        rs = Nothing
+        Exit Sub
+ErrHandler:
+        ErrMod.VisErr("modFinsk,FIKelaPrintAll")
         Err.Clear()
     End Sub
 End Module

@@ -662,58 +662,6 @@ ErrHandler:
         End If
     End Function
 
-    ''' <summary>
-    ''' Prints one KELA form for each Kode 32000 row that shares a TVRID with a non-22000 row of
-    ''' invoice lngFaktID. Errors are shown and then cleared, so the caller does not see them.
-    ''' </summary>
-    Sub FIKelaPrintAll(ByRef lngFaktID As Integer)
-        Dim lngRID As Integer
-        Dim lngBID As Integer
-        Dim sSQL As String
-        Dim rs As Recordset
-        Dim lngCID As Integer
-        Dim lngKelaID As Integer
-        Dim strMsg As String
-        Dim bPrintSwedish As Boolean
-        Dim kelaform As clsKelaTVR
-        On Error GoTo ErrHandler
-
-        lngCID = pubCID
-
-        ' LCID 1053 is Swedish (Sweden) and 2077 is Swedish (Finland). Any other UI culture leaves
-        ' PrintInSwedish False.
-        If System.Threading.Thread.CurrentThread.CurrentUICulture.LCID = 1053 Or System.Threading.Thread.CurrentThread.CurrentUICulture.LCID = 2077 Then
-            bPrintSwedish = True
-        End If
-
-        sSQL = "SELECT J.BID AS BID, J.RID AS RID, J.TVRID AS TVRID" & " FROM Journal AS J" & " LEFT JOIN Journal as J2 ON J.TVRID = J2.TVRID" & " WHERE J2.FaktID = " & lngFaktID & " AND J2.KODE <> " & CStr(22000) & " AND J.Kode = " & CStr(32000)
-
-        rs = New Recordset
-        rs.CursorLocation = CursorLocationEnum.adUseClient
-        rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-        Do While Not rs.EOF
-            If Not IsDBNull(rs.Fields("TVRID").Value) Then
-                ' The worker is reloaded for each row because rows can belong to different workers
-                ' and clinics.
-                WkrPrint.IniWorker(rs.Fields("BID").Value, rs.Fields("RID").Value)
-                kelaform = New clsKelaTVR()
-                kelaform.PrintInSwedish = bPrintSwedish
-                kelaform.KelaID = rs.Fields("TVRID").Value
-                kelaform.OpenKela(rs.Fields("TVRID").Value)
-                kelaform.PrintKela()
-            End If
-
-            rs.MoveNext()
-        Loop
-
-        rs.Close()
-        rs = Nothing
-        Exit Sub
-ErrHandler:
-        ErrMod.VisErr("modFinsk,FIKelaPrintAll")
-        Err.Clear()
-    End Sub
-
 
     ''' <summary>
     ''' Returns the parts arranged in GLBDateFormat, or "" when the result is not a date in the

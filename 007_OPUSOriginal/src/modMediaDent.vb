@@ -20,7 +20,7 @@ Module modMediaDent
 		If GLBPID > 0 And BasisDir <> "" Then
 			
 			If Dir(BasisDir, FileAttribute.Directory) = "" Then
-                If Rallavik.UI.General.UserMessage.ShowQuestion("Vil du opprette mappen " & BasisDir & "?") <> System.Windows.Forms.DialogResult.Yes Then
+                If OPUS.UI.General.UserMessage.ShowQuestion("Vil du opprette mappen " & BasisDir & "?") <> System.Windows.Forms.DialogResult.Yes Then
                     Exit Function
                 End If
 				MkDir(BasisDir)
@@ -78,11 +78,11 @@ Err_RefreshNORRADOR:
 			Select Case Err.Number
 				
 				Case -2147023174
-                    Rallavik.UI.General.UserMessage.ShowError("Feil ved kommunikasjon med Mediadent. Prøv på nytt.")
+                    OPUS.UI.General.UserMessage.ShowError("Feil ved kommunikasjon med Mediadent. Prøv på nytt.")
 				Case 429
-                    Rallavik.UI.General.UserMessage.ShowError("Finner ikke Mediadent")
+                    OPUS.UI.General.UserMessage.ShowError("Finner ikke Mediadent")
 				Case Else
-                    Rallavik.UI.General.UserMessage.ShowError("Feil ved kommunikasjon med Mediadent. Prøv på nytt.")
+                    OPUS.UI.General.UserMessage.ShowError("Feil ved kommunikasjon med Mediadent. Prøv på nytt.")
 			End Select
 			
 			' Reset so the next call creates a new Mediadent object.

@@ -379,5 +379,21 @@ Namespace Global.OPUS.Original
             Public wSecond As Short
             Public wMilliseconds As Short
         End Structure
+
+        ' Written from their caller (clsDentalEye.ExecDDEMessage): the Win32 values of WinExec's show command, of its
+        ' file-not-found result and of DdeInitialize's client flags.
+        Public Enum ShowWindowCommands As Integer
+            SW_RESTORE = 9
+        End Enum
+
+        Public Enum LoadResultEnum As Integer
+            ERROR_FILE_NOT_FOUND = 2
+        End Enum
+
+        Public Enum AppClassInitEnum As Integer
+            APPCMD_CLIENTONLY = &H10
+            MF_SENDMSGS = &H2000000
+            MF_POSTMSGS = &H4000000
+        End Enum
     End Module
 End Namespace

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of mod_Print.vb; they wait for the forms/reports rptNAV080704_2019A1, rptNAV080704_2019A2, rptNAV080704_2019A3, rptNAV080704_2019B1, rptNAV080704_2019B2, rptNAV080704_2019B3, rptNAV080704_2019C1, rptNAV080704_2019C2, rptNAV080704_2019C3, rptNAV080704_2019D1, rptNAV080704_2019D2, rptNAV080704_2019DInfo, rpt_NAV080704, rpt_NAV080704B, rpt_NAV080704B2, rpt_NAV080704C, rpt_NAV080704C2, rpt_NAV080704D (issues 14, 15); members of left-out code GetBarcode2, GetProviderText, PageType, PrintReport, mod_Print.
+' Left out: members moved unchanged out of mod_Print.vb; they wait for the forms/reports rptNAV080704_2019A1, rptNAV080704_2019A2, rptNAV080704_2019A3, rptNAV080704_2019B1, rptNAV080704_2019B2, rptNAV080704_2019B3, rptNAV080704_2019C1, rptNAV080704_2019C2, rptNAV080704_2019C3, rptNAV080704_2019D1, rptNAV080704_2019D2, rptNAV080704_2019DInfo, rpt_NAV080704, rpt_NAV080704B, rpt_NAV080704B2, rpt_NAV080704C, rpt_NAV080704C2, rpt_NAV080704D (issues 14, 15) (PrintNAV0807 calls the two print members here); members of left-out code GetBarcode2, GetProviderText, PageType, PrintReport, mod_Print.
 Imports OPUS.Original
 Imports ADODB
 Imports OPUS.UI.General
@@ -165,6 +165,17 @@ err_Renamed:
 err_Renamed:
 		UserMessage.ShowError(CStr(Err.Number) & " " & Err.Description)
 		Err.Clear()
+	End Sub
+
+	''' <summary>
+	''' Only 2019 selects the 2019 layout. Any other value prints the 2011 layout.
+	''' </summary>
+	Public Sub PrintNAV0807(ByVal ID As Long, ByVal codeX As Integer, ByVal includeNavPages As Boolean)
+		If codeX = 2019 Then
+			PrintNAV0807_2019(ID, includeNavPages)
+		Else
+			PrintNAV0807_2011(ID, includeNavPages)
+		End If
 	End Sub
 End Module
 End Namespace

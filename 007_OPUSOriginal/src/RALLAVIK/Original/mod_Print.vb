@@ -9,17 +9,6 @@ Imports RALLAVIK.Original
 Namespace Global.OPUS.Original
 Partial Module mod_Print
 	''' <summary>
-	''' Only 2019 selects the 2019 layout. Any other value prints the 2011 layout.
-	''' </summary>
-	Public Sub PrintNAV0807(ByVal ID As Long, ByVal codeX As Integer, ByVal includeNavPages As Boolean)
-		If codeX = 2019 Then
-			PrintNAV0807_2019(ID, includeNavPages)
-		Else
-			PrintNAV0807_2011(ID, includeNavPages)
-		End If
-	End Sub
-
-	''' <summary>
 	''' Each page kind maps to its own page code and form type in GetBarcode2.
 	''' </summary>
 	Private Enum PageType
