@@ -225,6 +225,8 @@ namespace OPUS.Main
         Nimi = 256,
         Opus_T = 512,
         Business = 1024,
+        // 007's modFaktura.FinnTekst (company texts in the Icelandic invoicing program): new bit.
+        Faktura = 2048,
         // Minor types that 049's Application.Utg2 asks for; no value in the first commit: new bits.
         ConnectOpus = 128,
         Practica = 32,

@@ -12,6 +12,8 @@ namespace OPUS.Data.Main
         CompanyCustomer = 5,
         Guardian = 6,
         Patient = 7,
+        // 007's MainOpus.StartHentPas searches for the patient under its Norwegian name.
+        Pasient = Patient,
         SpecialistCustomer = 8,
         DentistCustomer = 9,
         TechnicianCustomer = 10,
