@@ -13,9 +13,10 @@ Friend Enum OpusLanguages As Short
     AllLanguages = 5
 End Enum
 
-' Sidexis.SendMessage.
+' Sidexis.SendMessage, modFaktura.FinnTekst. Iceland has no index of its own in this version's OpusLang (see below): new.
 Friend Enum LanguageCode As Short
     Norsk = 1
+    IceLand = 6
 End Enum
 
 ' PASIENT (gender and personal number by language). This version's OpusLang gives Iceland no index of its own (it is
