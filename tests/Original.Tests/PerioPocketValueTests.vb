@@ -1,0 +1,20 @@
+Imports OPUS.Original
+Imports Xunit
+
+' Perio: pocket depths of 10 to 12 mm are kept as one character, A to C, in the examination strings
+' (BPerios.AdjustValueToDB on the way in, ConvertValueFromDB and ConvValFromDB on the way out).
+Public Class PerioPocketValueTests
+
+    <Fact>
+    Public Sub DepthsAboveNineAreStoredAsOneLetter()
+        Dim perios As New BPerios()
+        Assert.Equal("B", perios.AdjustValueToDB("11"))
+        Assert.Equal("7", perios.AdjustValueToDB("7"))
+        Assert.Equal("0", perios.AdjustValueToDB(""))
+        Assert.Equal(CShort(11), perios.ConvertValueFromDB("b"))
+        Assert.Equal(CShort(0), perios.ConvertValueFromDB(" "))
+        Assert.Equal("12", perios.ConvValFromDB("C"))
+        Assert.Equal("", perios.ConvValFromDB(" "))
+    End Sub
+
+End Class
