@@ -46,4 +46,79 @@ Partial Friend Module DentalVision
 
     End Function
 
+
+    Public Function SendMessage(Optional ByVal Mode As String = "") As Short
+        Dim fnIntegration As Short
+        Dim hwndWindow As Integer
+        Dim strF As String
+
+
+        strF = ""
+        If GLBPID > 0 Then
+            ' A Mode starting with "B" or "b" selects background activation; anything else,
+            ' including empty, selects foreground.
+            If Mode <> "" Then strF = UCase(Left(Mode, 1))
+            If strF = "B" Then strF = "b" Else strF = "p"
+            strDentalVision = GlbXRayLink(9).Cmd
+            strIntegrationFile = GlbXRayLink(9).DB
+            strIDNr = CStr(objPas.Code1)
+            strNr = ""
+            strName = objPas.PasENavn
+            strVorn = objPas.PasFNavn
+            ' A birth date of 01.01.0001 counts as unknown and is sent as an empty #PGEB.
+            If objPas.PasFDato <> DataKonv.MakeDate("0001", "01", "01") Then
+                strGeb = VB6.Format(objPas.PasFDato, "dd.mm.yyyy")
+            Else
+                strGeb = ""
+            End If
+            strStr = ""
+            strPlz = ""
+            strOrt = ""
+            ' Sex 1 is sent as "0", 2 as "1", and any other value as "2".
+            If objPas.Sex = 1 Then
+                strSex.Value = "0"
+            ElseIf objPas.Sex = 2 Then
+                strSex.Value = "1"
+            Else
+                strSex.Value = "2"
+            End If
+            strLand = ""
+            strTeleHome = ""
+            strTeleWork = ""
+            strTelefax = ""
+            strSocialID = ""
+            ' Empty fields still get their #KEY= line, so every key is always present.
+            strGroup = "[DENTVIS]" & vbCrLf & "#PIDNR=" & strIDNr & vbCrLf & "#PNR=" & strNr & vbCrLf & "#PNAME=" & strName & vbCrLf & "#PVORN=" & strVorn & vbCrLf & "#PGEB=" & strGeb & vbCrLf & "#PSEX=" & strSex.Value & vbCrLf & "#PSTR=" & strStr & vbCrLf & "#PPLZ=" & strPlz & vbCrLf & "#PORT=" & strOrt & vbCrLf & "#PLAND=" & strLand & vbCrLf & "#PTELEHOME=" & strTeleHome & vbCrLf & "#PTELEWORK=" & strTeleWork & vbCrLf & "#PTELEFAX=" & strTelefax & vbCrLf & "#PSOCIALID=" & strSocialID
+            ' Converts the text to the OEM code page in place before it is written; the length
+            ' stays the same.
+            CharToOemBuff(strGroup, strGroup, Len(strGroup))
+            ' Errors are trapped only from here on, so a failed file write returns 0.
+            On Error GoTo ErrorHandler
+            fnIntegration = FreeFile()
+            FileOpen(fnIntegration, strIntegrationFile, OpenMode.Output, OpenAccess.Write, OpenShare.LockWrite)
+            PrintLine(fnIntegration, strGroup)
+            FileClose(fnIntegration)
+            ' DentalVision is started only when no "SVMDIFRAME" window exists; a running instance
+            ' is just activated.
+            hwndWindow = FindWindow("SVMDIFRAME", Nothing)
+            If hwndWindow = 0 Then
+                ' Only WinExec result 2 (file not found) is reported; the function then returns 0.
+                If WinExec(strDentalVision, 9) = 2 Then
+                    OPUS.UI.General.UserMessage.ShowError("Failed to start DentalVision")
+                    Exit Function
+                End If
+            End If
+            If strF = "b" Then
+                DVBgActivate()
+            Else
+                DVActivate()
+            End If
+            Return 1
+        Else
+            Return 0
+        End If
+ErrorHandler:
+        OPUS.UI.General.UserMessage.ShowError("Link Dental Vision" & vbCrLf & "Run-time Error #" & Err().Number & " - " & Err().Description)
+        Return 0
+    End Function
 End Module

@@ -29,4 +29,68 @@ Partial Module modOwandy
 
     End Function
 
+
+    Function StartQV(ByVal Mode As String) As Long
+        Dim iMode As Long
+        Dim ModeS As String = Nothing
+        Dim KeyStr As String
+        Dim DBPath As String
+        Dim DBDisk As String
+
+        Dim QVCmd As String
+        Dim HistCmd As String
+        Dim ResCmd As String
+
+        Dim sPasLName As String
+        Dim sPasFName As String
+        Dim sPasNr As String
+
+        Dim lRet As Double
+        Dim lMsgRet As Long
+
+        If GLBPID > 0 Then
+
+            If Mode <> "" Then
+                ModeS = UCase(Left(Mode, 1))
+            End If
+
+            If ModeS = "B" Then
+                iMode = vbNormalNoFocus
+            Else
+                iMode = vbNormalFocus
+            End If
+
+            QVCmd = GlbXRayLink(20).Cmd
+            DBPath = GlbXRayLink(20).DB
+            DBDisk = Left(DBPath, 1)
+
+            sPasLName = Left(objPas.PasENavn, 20)
+            sPasFName = Left(objPas.PasFNavn, 20)
+            sPasNr = CType(objPas.Code1, String)
+            If (Len(sPasNr) > 5) Then
+                UserMessage.ShowError("Pasientnummer kan ikke ha mer enn 5 siffer!")
+                StartQV = 0
+                Exit Function
+            End If
+
+            KeyStr = "/P:" & sPasNr & "," & sPasLName & "," & sPasFName
+
+            HistCmd = "/SET_PATIENT_PATH_TO: " & DBPath
+            ResCmd = KeyStr
+
+            lMsgRet = 0&
+
+
+            lRet = Shell(QVCmd & " " & DBDisk & " /LINK " & Trim(Str(lMsgRet)), iMode)
+
+            Call ExecCmd(HistCmd)
+            Call ExecCmd(ResCmd)
+
+            If ModeS <> "B" And IsWindow(hWndQV) <> 0 Then Call SetForegroundWindow(hWndQV)
+
+            StartQV = 1
+            Exit Function
+        End If
+
+    End Function
 End Module
