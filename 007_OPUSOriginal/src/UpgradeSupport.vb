@@ -880,4 +880,54 @@ Partial Module UpgradeSupport
 
     End Function
 
+
+    ''' <summary>
+    ''' Loads the patient, then optionally tells the active X-ray link, then writes one audit record
+    ''' per change of patient or worker. The result is True only when objPas.Load succeeds.
+    ''' </summary>
+    Public Function PasVelg(ByVal PID As Integer, Optional ByVal elderixCustomerChange As Boolean = False)
+
+        On Error GoTo Err_Handler
+        If objPas.Load(PID, elderixCustomerChange) Then
+            Dim XRayMode As String
+
+            GLBJrOppdatert = 0
+            XRayMode = GlbXRayLink(0).Mode
+            ' Only a mode whose first character is "B" or "b" notifies a link. Which link is
+            ' chosen by exact, case-sensitive comparison of GlbXRayLink(0).Name.
+            If UCase(Left(XRayMode, 1)) = "B" Then   'Starte Bar til valg av pasient
+
+                If GlbXRayLink(0).Name = "XVAssistant" Then XRayVision.StartXVa3("Bar")
+                If GlbXRayLink(0).Name = "DentalVision" Then DentalVision.SendMessage("Background")  'Background mode
+                If GlbXRayLink(0).Name = "Dimaxis" Then Dimaxis.SendMessage(0, XRayMode)
+                If GlbXRayLink(0).Name = "Custom" Then
+                    Dim XRayParam As Integer
+                    Dim Command As String = ""
+                    XRayParam = CInt(XRayMode)
+                    StartCustomLink(XRayParam, Command)
+                End If
+            End If
+
+            ' bz and ca remember the last audited patient and worker. Selecting the same patient
+            ' again as the same worker writes no new record, and a GLBPID of 0 or less is never
+            ' audited.
+            If ((bz <> GLBPID) Or (ca <> pubWID)) And GLBPID > 0 Then
+                bz = GLBPID
+                ca = pubWID
+                ' The audit uses GLBPID, not the PID argument, so it records whatever GLBPID holds
+                ' after the load.
+                MainOpus.Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.NoTable, 0, 0, clsAudit.AuditType.Session, clsAudit.AuditEvent.SelectPatient, clsAudit.AuditSeverity.Low, "PatientID " & GLBPID & " Selected", False)
+            End If
+
+            Return True
+        End If
+
+        Return False
+' Reached only through On Error, because both normal paths return before this label. Resume Next
+' continues after the failing statement, so an error inside the X-ray or audit steps can still end
+' in Return True.
+Err_Handler:
+        ErrMod.VisErr("PasVelg, Pasient")
+        Resume Next
+    End Function
 End Module

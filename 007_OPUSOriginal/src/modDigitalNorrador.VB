@@ -2022,4 +2022,115 @@ Err_:
     End Function
 
 #End Region
+
+    Public Function StartSectra(Optional ByRef Mode As String = "") As Short
+
+        Try
+
+            If GLBPID <= 0 Then
+                Exit Function
+            End If
+
+            Dim appData As OPUS.Global.OpusGlobal = OPUS.Global.OpusGlobal.Instance()
+
+            If String.IsNullOrWhiteSpace(DirectCast(appData.ActiveCustomer, OPUS.Data.Main.MainActor).PersonalNo) Then
+                OPUS.UI.General.UserMessage.ShowError(ProjectResources.Journal_Error_PatientHasIncompleteSSN)
+                Return 1
+            End If
+
+            'varStn
+            Dim _host As String = GlbXRayLink(XRayLinkIdx.IdxSectra).Stn
+
+            Dim _user As String = appData.LoginInfo.UserName
+            If GlbXRayLink(XRayLinkIdx.IdxSectra).ADLogin Then
+                _user = appData.LoginInfo.Domain & "\" & appData.LoginInfo.UserName
+            End If
+
+            Dim _pasID As String = objPas.DisplayedPersonalNo.Replace("-", "")
+
+            Dim _timeStamp As String = System.Convert.ToInt32(DateTime.UtcNow.Subtract(New DateTime(1970, 1, 1)).TotalSeconds).ToString
+            Dim _userPassword As String = Crypto.Blowfish.Decrypt(_opusChryptoKey, GlbXRayLink(XRayLinkIdx.IdxSectra).Password)
+
+            If (New UI.Main.Helper.Sectra).StartSectra(_host, _user, _pasID, _timeStamp, _userPassword) Then
+                Return 1
+            End If
+
+            UserMessage.ShowInformation(LoadResString(400))
+            Return 0
+
+        Catch ex As Exception
+            UserMessage.ShowInformation(LoadResString(400))
+
+        End Try
+        Return 0
+
+
+    End Function
+
+    Public Function StartDentalStudio(Optional ByRef Mode As String = "") As Short
+
+        On Error GoTo err
+
+        If GLBPID <= 0 Then
+            Exit Function
+        End If
+
+        Dim _firstname = objPas.PasFNavn
+        Dim _lastname As String = objPas.PasENavn
+        Dim _birthdate As DateTime = objPas.PasFDato
+        Dim _patid As Integer = CInt(CStr(objPas.Code1))
+        Dim _gender As Byte = objPas.Sex
+        Dim _exe As String = GlbXRayLink(XRayLinkIdx.IdxDentalStudio).Cmd
+
+        If Not String.IsNullOrWhiteSpace(_exe) Then
+            If (New UI.Main.Helper.DentalStudio()).StartDentalStudio(_firstname, _lastname, _gender, _patid, _birthdate, _exe) Then
+                Return 1
+            End If
+        End If
+
+        UserMessage.ShowInformation(LoadResString(400))
+        Return 0
+
+err:
+        UserMessage.ShowInformation(LoadResString(400))
+        Return 0
+
+    End Function
+
+    Public Function StartTrios(Optional ByRef Mode As String = "") As Short
+
+
+        On Error GoTo err
+
+        If GLBPID <= 0 Then
+            Exit Function
+        End If
+
+        Dim _applicationPath As String = GlbXRayLink(XRayLinkIdx.IdxTrios).Cmd
+        Dim _standalonePath As String = GlbXRayLink(XRayLinkIdx.IdxTrios).Stn
+        Dim _userName As String = GlbXRayLink(XRayLinkIdx.IdxTrios).Username
+        Dim _password As String = Crypto.Blowfish.Decrypt(_opusChryptoKey, GlbXRayLink(XRayLinkIdx.IdxTrios).Password)
+        Dim _firstName As String = objPas.PasFNavn
+        Dim _lastName As String = objPas.PasENavn
+        Dim _birthDate As DateTime = objPas.PasFDato
+        Dim _patientId As Integer = CInt(CStr(objPas.Code1))
+        Dim _userId As Integer = objPas.ActorID
+
+        If GlbXRayLink(XRayLinkIdx.IdxTrios).ID = "LOGIN" Then
+            _firstName = "Anonymous"
+            _lastName = "Patient"
+        End If
+
+        If (New UI.Main.Helper.Trios()).StartTrios(_applicationPath, _standalonePath, _userName, _password, _firstName, _lastName, _patientId, _birthDate, _userId) Then
+            Return 1
+        End If
+
+        UserMessage.ShowInformation(LoadResString(400))
+        Return 0
+
+err:
+        UserMessage.ShowInformation(LoadResString(400))
+        Return 0
+
+    End Function
 End Module

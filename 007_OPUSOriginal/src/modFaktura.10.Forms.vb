@@ -1,55 +1,10 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modFaktura.10.vb; they wait for members of left-out code GetJawText, GetToothNoJaw, MakeInvoicingReferenceNumber, PrintTVRLinesToFile.
+' Left out: members moved unchanged out of modFaktura.10.vb; PrintTVRLines waits for JOURNAL1.GetJawText/GetToothNoJaw (JOURNAL1.7.Gaps.vb).
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module modFaktura
-    Public Function MakeOCR(ByVal strRefNo As String, ByVal OCRID As String, ByVal FaktNo As String,
-                            ByVal dtmBirthDate As Date, ByVal customerNo As String, ByVal lngActorID As Long) As String
-        Dim strTmp As String = ""
-        Dim I, j As Short
-        Dim k As Short = 2
-        Dim Sum As Short = 0
-
-        ' A reference passed in is returned as it is, with no digits added.
-        If Len(strRefNo) = 0 Then
-            ' A blank or all-zero invoice number falls back to MakeInvoicingReferenceNumber. A
-            ' FaktNo of Nothing throws here.
-            If Trim(FaktNo.Replace("0", String.Empty)).Length <> 0 Then
-                strTmp = OCRID & VB6.Format(FaktNo, "000000000")
-                ' The length digit is (current length + 2) mod 10, so it counts itself and the
-                ' check digit. Example: "12" & "345" gives "12000000345", 11 characters, so 3 is
-                ' added and the final number has 13.
-                strTmp = strTmp & (Len(strTmp) + 2) Mod 10
-                ' MOD10 works from the right with weights 2, 1, 2, ... A two-digit product is
-                ' replaced by its digit sum, so 7 * 2 = 14 gives 5. Check digit = (10 - sum mod
-                ' 10) mod 10, so a sum of 47 gives 3 and 50 gives 0.
-                For I = Len(strTmp) To 1 Step -1
-                    j = Val(Mid(strTmp, I, 1))
-                    j = j * k
-                    If Len(CStr(j)) = 2 Then
-                        ' 2 * 5 = 10 . 1 + 0.. =>
-                        j = Val(Mid(j, 1, 1)) + Val(Mid(j, 2, 1))
-                    End If
-                    Select Case k
-                        Case 1
-                            k = 2
-                        Case 2
-                            k = 1
-                    End Select
-                    Sum = Sum + Val(j)
-                Next I
-                strTmp = strTmp & (10 - (Sum Mod 10)) Mod 10
-            Else
-                strTmp = MakeInvoicingReferenceNumber(dtmBirthDate, customerNo, OCRID, lngActorID)
-            End If
-        Else
-            strTmp = strRefNo
-        End If
-
-        MakeOCR = strTmp
-    End Function
 
     Private Sub PrintTVRLines(ByRef lngFKID As Integer, ByRef iRec As Short, ByRef strOtherInfo As String)
         Dim strSQL As String = ""
