@@ -15,6 +15,11 @@ namespace OPUS.BusinessLogic.Enums
         // Written from 007's InngGiro2 (the export checks): no value in the first commit: new.
         InvalidStatus = 9,
         MultipleStatus = 10,
-        Registered = 11
+        Registered = 11,
+        // 007's modFaktura (invoice export checks): an exported invoice is Exported under another name; the final export
+        // status and the mixed status of a batch stand nowhere: values new.
+        ExportInvoice = Exported,
+        FinalExportInvoice = 12,
+        Invoice = 13
     }
 }
