@@ -10,6 +10,8 @@ namespace OPUS.BusinessLogic.Enums
         PrivateDentist = 5,
         FTV = 6,
         OlderThanExtendedChildAge = 7,
-        ValidElectiveDentist = 8
+        ValidElectiveDentist = 8,
+        // the register dialog's false registration: that listing is deleted, the code is not stored
+        FailedLisning = 9
     }
 }
