@@ -57,6 +57,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenPatientCategoryStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPatientCategoryStatistics" } },
                 { typeof(OpenSelectHomeAndSectionEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmSelectHomeAndSection" } },
                 { typeof(OpenSmsStatusEventArgs), new[] { "Rallavik.UI.Wpf.View.SmsStatusView" } },
+                { typeof(OpenPediatricResponsibilityEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPediatricResponsibility" } },
                 // a window with its view model
                 { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
                 // pages, hosted in frmMdiChild

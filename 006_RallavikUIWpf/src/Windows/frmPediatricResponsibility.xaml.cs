@@ -267,7 +267,7 @@ namespace Rallavik.UI.Wpf.Windows
             modelPediatricInfo.UserID = OpusGlobal.Instance().ActiveEmployee.ActorID;
             modelPediatricInfo.BusinessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
             modelPediatricInfo.Active = true;
-            modelPediatricInfo.NotListedCode = NotListedCode.I;
+            modelPediatricInfo.NotListedCode = NotListedCode.Listed;
             modelPediatricInfo.IsInCatchmentArea = checkBoxInCatchmentArea.IsChecked;
             modelPediatricInfo.ExaminedThisYear = false;
 
@@ -341,7 +341,7 @@ namespace Rallavik.UI.Wpf.Windows
             modelPediatricInfo.BusinessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
             modelPediatricInfo.Active = true;
             // NotListedCode is cleared here, unlike the register path, which always sends
-            // NotListedCode.I.
+            // NotListedCode.Listed.
             modelPediatricInfo.NotListedCode = null;
             modelPediatricInfo.IsInCatchmentArea = checkBoxInCatchmentArea.IsChecked;
             modelPediatricInfo.ExaminedThisYear = false;

@@ -6,10 +6,12 @@ using System.Windows.Documents;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.Global;
 //using OPUS.History; (stands nowhere; nothing in this file uses it)
-using BusinessLogic = OPUS.BusinessLogic;
 
 namespace Rallavik.UI.Wpf.Windows
 {
+    // inside the namespace, so that the alias is found before the namespace Rallavik.BusinessLogic
+    using BusinessLogic = OPUS.BusinessLogic;
+
     /// <summary>
     /// Interaction logic for frmPediatricResponsibilityRegister.xaml
     /// </summary>
@@ -111,17 +113,17 @@ namespace Rallavik.UI.Wpf.Windows
 
         private void radioButtonOlderThan19_Checked(object sender, RoutedEventArgs e)
         {
-            this.notListedCode = BusinessLogic.Enums.NotListedCode.OlderThan19;
+            this.notListedCode = BusinessLogic.Enums.NotListedCode.OlderThanExtendedChildAge;
         }
 
         private void radioButtonMoved_Checked(object sender, RoutedEventArgs e)
         {
-            this.notListedCode = BusinessLogic.Enums.NotListedCode.Moved;
+            this.notListedCode = BusinessLogic.Enums.NotListedCode.MovedOut;
         }
 
         private void radioNotShown_Checked(object sender, RoutedEventArgs e)
         {
-            this.notListedCode = BusinessLogic.Enums.NotListedCode.NotShown;
+            this.notListedCode = BusinessLogic.Enums.NotListedCode.NotShownSeveralCalls;
         }
 
         private void radioPrivateDentist_Checked(object sender, RoutedEventArgs e)
@@ -153,7 +155,7 @@ namespace Rallavik.UI.Wpf.Windows
                     // they were saved.
                     date = date.AddMilliseconds(DateTime.Now.TimeOfDay.TotalMilliseconds);
                     _pediatricInfo.StartDate = date;
-                    _pediatricInfo.ChangedCode = BusinessLogic.Enums.ChangedCode.Changed;
+                    _pediatricInfo.ChangedCode = BusinessLogic.Enums.ChangedCode.Manual;
                     if (pedController.InsertPediatricInfo(_pediatricInfo))
                     {
                         // The patient's current data is saved to history before the head row is
@@ -198,7 +200,7 @@ namespace Rallavik.UI.Wpf.Windows
                     if (reMove)
                     {
                         _pediatricInfo.NotListedCode = this.notListedCode;
-                        _pediatricInfo.ChangedCode = BusinessLogic.Enums.ChangedCode.Changed;
+                        _pediatricInfo.ChangedCode = BusinessLogic.Enums.ChangedCode.Manual;
                         // A false registration is removed outright instead of being given an end
                         // status; the delete asks its own confirmation, and _okToClose is still
                         // set below even if the user declines.
@@ -238,7 +240,7 @@ namespace Rallavik.UI.Wpf.Windows
                         date = date.AddMilliseconds(DateTime.Now.TimeOfDay.TotalMilliseconds);
                         _pediatricInfo.NotListedCode = this.notListedCode;
                         _pediatricInfo.EndDate = date;
-                        _pediatricInfo.ChangedCode = BusinessLogic.Enums.ChangedCode.Changed;
+                        _pediatricInfo.ChangedCode = BusinessLogic.Enums.ChangedCode.Manual;
                         // A new listing row is inserted only after the end update succeeds, so a
                         // failed end never leaves two open rows for the patient.
                         if (pedController.UpdatePediatricInfoListedEnd(_pediatricInfo))
@@ -290,12 +292,12 @@ namespace Rallavik.UI.Wpf.Windows
                 {
                     case BusinessLogic.Enums.NotListedCode.PrivateDentist:
                     case BusinessLogic.Enums.NotListedCode.FTV:
-                    case BusinessLogic.Enums.NotListedCode.NotShown:
+                    case BusinessLogic.Enums.NotListedCode.NotShownSeveralCalls:
                     case BusinessLogic.Enums.NotListedCode.OtherReason:
                         OPUS.Global.OpusGlobal.Instance().MainWebService.SaveCustomerHistoryOriginalData(_pediatricInfo.PatientID, OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID);
                         OPUS.Global.OpusGlobal.Instance().MainWebService.SavePatientAsFinished(new List<int>() { _pediatricInfo.PatientID });
                         break;
-                    case BusinessLogic.Enums.NotListedCode.Moved:
+                    case BusinessLogic.Enums.NotListedCode.MovedOut:
                         OPUS.Global.OpusGlobal.Instance().MainWebService.SaveCustomerHistoryOriginalData(_pediatricInfo.PatientID, OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID);
 
                         System.Data.DataSet dsInsurExists = OPUS.Global.OpusGlobal.Instance().MainWebService.GetPatientDynamicByID(OPUS.Data.Main.PatientDataSelection.Head, _pediatricInfo.PatientID);
