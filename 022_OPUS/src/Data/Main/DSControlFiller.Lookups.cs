@@ -97,6 +97,24 @@ namespace OPUS.Data.Main
             return 0;
         }
 
+        /// <summary>The licence id of the business (006 county invoicing and economy statistics, 055, 007 frmHenvList); 0 when none.</summary>
+        public int GetBusinessLicenseIDByActorID(int businessID)
+        {
+            foreach (BusinessRow row in Business)
+            {
+                if (row.RowState != DataRowState.Deleted && row.ActorID == businessID)
+                    return row.IsNull("BusinessLicenseID") ? 0 : row.BusinessLicenseID;
+            }
+            return 0;
+        }
+
+        /// <summary>The licence id of the employee (the same callers); 0 when none.</summary>
+        public int GetEmployeeLicenseIDByEmployeeID(int employeeID)
+        {
+            EmployeeRow row = Employee.FindByActorID(employeeID);
+            return row == null || row.IsNull("EmployeeLicenseID") ? 0 : row.EmployeeLicenseID;
+        }
+
         public partial class EmployeeDataTable
         {
             public EmployeeRow FindByActorID(int actorID)
