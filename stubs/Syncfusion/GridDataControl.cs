@@ -1,5 +1,5 @@
 // Stand-in for Syncfusion.Windows.Controls.Grid.GridDataControl and its column/summary elements (Syncfusion.Grid.Wpf,
-// not served). Only what 006's XAML sets; the grid hands on to WPF's DataGrid: each VisibleColumn becomes a bound text column.
+// not served). Only what 006's XAML sets and its code calls (column IsHidden/Width, Data.ISummaryColumn); the grid hands on to WPF's DataGrid: each VisibleColumn becomes a bound text column.
 using System.Collections.ObjectModel;
 using System.Collections.Specialized;
 using System.Windows;
@@ -66,16 +66,81 @@ namespace Syncfusion.Windows.Controls.Grid
             Columns.Clear();
             foreach (GridDataVisibleColumn column in VisibleColumns)
             {
-                Columns.Add(new DataGridTextColumn { Header = column.HeaderText ?? column.MappingName, Binding = new Binding(column.MappingName) });
+                var gridColumn = new DataGridTextColumn { Header = column.HeaderText ?? column.MappingName, Binding = new Binding(column.MappingName) };
+                column.GridColumn = gridColumn;
+                column.Apply();
+                Columns.Add(gridColumn);
             }
         }
     }
 
     public class GridDataVisibleColumn : DependencyObject
     {
+        private bool isHidden;
+        private GridDataControlLength width = new GridDataControlLength(1.0, GridControlLengthUnitType.Auto);
+
         public string MappingName { get; set; }
         public string HeaderText { get; set; }
         public GridDataColumnStyle ColumnStyle { get; set; }
+        public GridDataColumnStyle HeaderStyle { get; set; }
+
+        /// <summary>A hidden column stays in VisibleColumns; its grid column is collapsed.</summary>
+        public bool IsHidden
+        {
+            get { return isHidden; }
+            set { isHidden = value; Apply(); }
+        }
+
+        public GridDataControlLength Width
+        {
+            get { return width; }
+            set { width = value; Apply(); }
+        }
+
+        /// <summary>The DataGrid column the grid made for this column (null until the column is in a grid).</summary>
+        internal DataGridColumn GridColumn { get; set; }
+
+        internal void Apply()
+        {
+            if (GridColumn == null)
+                return;
+            GridColumn.Visibility = isHidden ? Visibility.Collapsed : Visibility.Visible;
+            GridColumn.Width = width.ToDataGridLength();
+        }
+    }
+
+    public enum GridControlLengthUnitType
+    {
+        Auto,
+        Pixel,
+        Star
+    }
+
+    /// <summary>The width of a grid column: a number of pixels, a share of the rest (Star) or the content's (Auto).</summary>
+    public struct GridDataControlLength
+    {
+        public GridDataControlLength(double value, GridControlLengthUnitType unitType)
+            : this()
+        {
+            Value = value;
+            UnitType = unitType;
+        }
+
+        public double Value { get; private set; }
+        public GridControlLengthUnitType UnitType { get; private set; }
+
+        internal DataGridLength ToDataGridLength()
+        {
+            switch (UnitType)
+            {
+                case GridControlLengthUnitType.Pixel:
+                    return new DataGridLength(Value, DataGridLengthUnitType.Pixel);
+                case GridControlLengthUnitType.Star:
+                    return new DataGridLength(Value, DataGridLengthUnitType.Star);
+                default:
+                    return new DataGridLength(1.0, DataGridLengthUnitType.Auto);
+            }
+        }
     }
 
     public class GridDataGroupColumn : DependencyObject
@@ -105,14 +170,14 @@ namespace Syncfusion.Windows.Controls.Grid
     {
         public GridDataSummaryRow()
         {
-            SummaryColumns = new ObservableCollection<GridDataSummaryColumn>();
+            SummaryColumns = new ObservableCollection<Syncfusion.Windows.Data.ISummaryColumn>();
         }
 
         public bool ShowSummaryInRow { get; set; }
-        public ObservableCollection<GridDataSummaryColumn> SummaryColumns { get; set; }
+        public ObservableCollection<Syncfusion.Windows.Data.ISummaryColumn> SummaryColumns { get; set; }
     }
 
-    public class GridDataSummaryColumn : DependencyObject
+    public class GridDataSummaryColumn : DependencyObject, Syncfusion.Windows.Data.ISummaryColumn
     {
         public string Name { get; set; }
         public string MappingName { get; set; }
@@ -155,5 +220,15 @@ namespace Syncfusion.Windows.Controls.Grid
     /// <summary>A panel around one child (the grid's scroll viewer in frmSearchFreeWorkPeriods).</summary>
     public class LayoutControl : ContentControl
     {
+    }
+}
+
+namespace Syncfusion.Windows.Data
+{
+    /// <summary>A column of a summary row (the grid's GridDataSummaryColumn is one).</summary>
+    public interface ISummaryColumn
+    {
+        string Name { get; set; }
+        string MappingName { get; set; }
     }
 }

@@ -105,7 +105,7 @@ namespace Rallavik.UI.Wpf.Windows
 
             var setting = new OPUS.Global.OpusSetting(false).GetSettingGroup(9000);
             _columnSetting = frm.Setting;
-            setting[OPUS.Main.OtherSettings.EconomicScedularStatisticColumnSetting].Value = _columnSetting;
+            setting[OPUS.Main.OtherSettings.frmEconomicScedularStatisticsShownColumns].Value = _columnSetting;
             OPUS.Global.OpusGlobal.Instance().Setting.SaveSettingGroup(setting);
             frm.Dispose();
 
@@ -123,7 +123,7 @@ namespace Rallavik.UI.Wpf.Windows
         private void GetVisibleColumnsSetting()
         {
             var setting = new OPUS.Global.OpusSetting(false).GetSettingGroup(9000);
-            _columnSetting = setting[OPUS.Main.OtherSettings.EconomicScedularStatisticColumnSetting].ValueToString();
+            _columnSetting = setting[OPUS.Main.OtherSettings.frmEconomicScedularStatisticsShownColumns].ValueToString();
 
             while (_columnSetting.Length < gridData.VisibleColumns.Count)
             {
@@ -325,7 +325,7 @@ namespace Rallavik.UI.Wpf.Windows
         /// </summary>
         private async Task<EconomicSchedularStatisticsRow> CreateEconomicSchedularStatistic(DataRow row, DateTime fromDate, DateTime toDate)
         {
-            var ds = await TaskEx.Run<DataSet>(() =>
+            var ds = await Task.Run<DataSet>(() =>
             {
                 return OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(GetSqlString(), null, GetParameters(row, fromDate, toDate), null, 0);
             });
