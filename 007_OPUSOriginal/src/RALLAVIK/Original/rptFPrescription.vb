@@ -8,7 +8,7 @@ Imports System.ComponentModel
 
 #End Region
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Class rptFPrescription
     Inherits DataDynamics.ActiveReports.ActiveReport
 

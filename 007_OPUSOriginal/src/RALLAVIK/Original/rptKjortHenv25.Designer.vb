@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Class rptKjortHenv25
 
     Inherits DataDynamics.ActiveReports.ActiveReport

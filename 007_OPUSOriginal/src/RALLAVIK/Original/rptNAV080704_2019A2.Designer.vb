@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Public Class rptNAV080704_2019A2
 

@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 ''' <summary>
 ''' Controls bind by DataField name, so source columns must keep those names.
 ''' </summary>

@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Class rptNoTRefusjon14
 	Inherits DataDynamics.ActiveReports.ActiveReport
     Friend WithEvents Shape37 As DataDynamics.ActiveReports.Shape

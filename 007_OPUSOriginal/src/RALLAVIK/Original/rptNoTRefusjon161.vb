@@ -1,14 +1,14 @@
 Imports OPUS.Original
 Imports DataDynamics
-Imports RALLAVIK.UI.Main
+Imports OPUS.UI.Main
 Imports Microsoft.VisualBasic.Compatibility.VB6
 Imports Microsoft.VisualBasic
-Imports RALLAVIK.Rome.Service
+Imports OPUS.Rome.Service
 Imports System
-Imports RALLAVIK.Helfo
+Imports OPUS.Helfo
 
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Class rptNoTRefusjon161
     Inherits DataDynamics.ActiveReports.ActiveReport
 

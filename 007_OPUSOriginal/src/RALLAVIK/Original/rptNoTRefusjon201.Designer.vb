@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Class rptNoTRefusjon201
     Inherits DataDynamics.ActiveReports.ActiveReport
 

@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Class rptNoTRefusjon202
     Inherits DataDynamics.ActiveReports.ActiveReport
     Public Sub New()

@@ -2,7 +2,7 @@ Imports OPUS.Original
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 
     Partial Public Class rptNoTRegning07
         Inherits DataDynamics.ActiveReports.ActiveReport

@@ -1,11 +1,11 @@
 Imports OPUS.Original
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports DataDynamics.ActiveReports.Toc
 Imports System.Drawing.Text
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Class rptNoTSamleregning16
     Inherits DataDynamics.ActiveReports.ActiveReport
 

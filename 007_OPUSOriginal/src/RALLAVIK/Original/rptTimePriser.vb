@@ -5,10 +5,10 @@ Imports OPUS.Original
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports ADODB
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports System.Resources
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 
 	Public Class rptTimePriser
 		Inherits ActiveReport

@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class rpt_NAV080704B2
     Inherits DataDynamics.ActiveReports.ActiveReport
 
