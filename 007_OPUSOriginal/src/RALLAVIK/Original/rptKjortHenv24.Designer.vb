@@ -3,9 +3,6 @@ Namespace Global.OPUS.Original
 Partial Public Class rptKjortHenv24
     Inherits DataDynamics.ActiveReports.ActiveReport
 
-    Private WithEvents PageHeader1 As DataDynamics.ActiveReports.PageHeader
-    Private WithEvents Detail1 As DataDynamics.ActiveReports.Detail
-    Private WithEvents PageFooter1 As DataDynamics.ActiveReports.PageFooter
 
     Public Sub New()
         InitializeComponent()

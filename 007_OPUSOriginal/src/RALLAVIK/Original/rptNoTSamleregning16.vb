@@ -9,11 +9,7 @@ Namespace Global.OPUS.Original
 Partial Public Class rptNoTSamleregning16
     Inherits DataDynamics.ActiveReports.ActiveReport
 
-    Public WithEvents Detail As DataDynamics.ActiveReports.Detail
-    Friend WithEvents lblPeriod As DataDynamics.ActiveReports.Label
 
-    Public ID As Long
-    Public InsuranceSystem As Integer
 
     Private Sub Detail_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail.Format
         If BNum(ID) = 0 = True Then Exit Sub

@@ -6,9 +6,6 @@ Namespace Global.OPUS.Original
 Partial Public Class rptNoTSamleregning18
 	Inherits DataDynamics.ActiveReports.ActiveReport
 
-	Public ID As Long
-	Public InsuranceSystem As Integer
-	Friend WithEvents lblPeriod As DataDynamics.ActiveReports.Label
 
 	Private Sub Detail_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail.Format
 		' Records where BNum(ID) is 0 get no bookmark.
