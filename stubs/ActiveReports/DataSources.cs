@@ -25,6 +25,7 @@ namespace DataDynamics.ActiveReports.DataSources
     {
         public OleDBDataSource() { }
         public OleDBDataSource(string connectionString, string sql) { ConnectionString = connectionString; SQL = sql; }
+        public OleDBDataSource(string connectionString, string sql, int commandTimeout) : this(connectionString, sql) { CommandTimeout = commandTimeout; }
         internal override DbConnection CreateConnection()
         {
             // Mono's OleDbConnection throws from its constructor and again from its finalizer, which ends the process;
@@ -38,6 +39,7 @@ namespace DataDynamics.ActiveReports.DataSources
     {
         public SqlDBDataSource() { }
         public SqlDBDataSource(string connectionString, string sql) { ConnectionString = connectionString; SQL = sql; }
+        public SqlDBDataSource(string connectionString, string sql, int commandTimeout) : this(connectionString, sql) { CommandTimeout = commandTimeout; }
         internal override DbConnection CreateConnection() { return new System.Data.SqlClient.SqlConnection(ConnectionString); }
     }
 }
