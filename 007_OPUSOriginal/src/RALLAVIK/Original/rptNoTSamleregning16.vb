@@ -41,7 +41,7 @@ Partial Public Class rptNoTSamleregning16
 Run:
 
         Dim intYear As Integer
-        intYear = Integer.Parse(InsuranceSystem.ToString.Substring(2, 4))
+        intYear = Integer.Parse(InsuranceSystem.ToString.Substring(0, 4))
 
         ' The backslash makes ActiveReports nest the bookmark, so the period and ID entry sits
         ' under its scheme-year entry in the table of contents.
