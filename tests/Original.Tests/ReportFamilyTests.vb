@@ -55,4 +55,27 @@ Public Class ReportFamilyTests
         Assert.Contains("Del 1", PageTexts(sv))
     End Sub
 
+    ' Sweden: the turnover survey prints the rows of its grid (a small DataTable) into its column text boxes, one row per
+    ' record (rptTurnover.ReportStart/FetchData).
+    <Fact>
+    Public Sub TurnoverReportPrintsTheRowsOfItsGrid()
+        Dim table As New System.Data.DataTable()
+        table.Columns.Add("Namn", GetType(String))
+        table.Columns.Add("Belopp", GetType(Decimal))
+        table.Rows.Add("Andersson", 1250D)
+        table.Rows.Add("Berg", 830.5D)
+        Using form As New System.Windows.Forms.Form()
+            Dim grid As New C1.Win.C1TrueDBGrid.C1TrueDBGrid()
+            form.Controls.Add(grid)
+            grid.DataSource = table
+            form.CreateControl()
+            Dim rpt As New rptTurnover(grid, "Omsättning")
+            rpt.Run()
+            Dim texts = PageTexts(rpt)
+            Assert.Contains("Omsättning", texts)
+            Assert.Contains("Andersson", texts)
+            Assert.Contains("Berg", texts)
+        End Using
+    End Sub
+
 End Class
