@@ -18,8 +18,8 @@ Public Class rptKjOrtSpes
         Label8.Text = LoadResString(2865)
         Label9.Text = LoadResString(2877)
         lblInvoiceDate.Text = LoadResString(2102)
-        lblOCR.Text = My.Resources.frmAutoRead_KIDID
-        lblPaymentPlan.Text = My.Resources.rptKjOrtSpes_PaymentPlan
+        lblOCR.Text = ProjectResources.frmAutoRead_KIDID
+        lblPaymentPlan.Text = ProjectResources.rptKjOrtSpes_PaymentPlan
     End Sub
 
     Private Sub rptKjOrtSpes_ReportStart(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ReportStart

@@ -292,9 +292,9 @@ Namespace Global.OPUS.Original
             Me.txtHeader.Text = _header
 
             ' Set the text of the header fields to the text
-            Me.lblText.Text = Properties.Resources.ResText_Text
-            Me.lblAmount.Text = Properties.Resources.ResText_Amount
-            Me.lblName.Text = Properties.Resources.ResText_Name
+            Me.lblText.Text = OPUS.UI.General.Properties.Resources.ResText_Text
+            Me.lblAmount.Text = OPUS.UI.General.Properties.Resources.ResText_Amount
+            Me.lblName.Text = OPUS.UI.General.Properties.Resources.ResText_Name
 
             ' Set the repeat properties of the report settings
             Me.GroupDetail.CanShrink = True
