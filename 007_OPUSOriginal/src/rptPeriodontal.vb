@@ -41,10 +41,10 @@ Public Class rptPeriodontal
 
         Me.GroupHeader1.Height = 2
 
-        Grid(grid)
+        Me.Grid(grid)
 
         ' The second grid is placed 140 units lower, so it prints below the first one.
-        Grid(grid2, 140)
+        Me.Grid(grid2, 140)
 
 
         Exit Sub
