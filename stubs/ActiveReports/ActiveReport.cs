@@ -132,6 +132,8 @@ namespace DataDynamics.ActiveReports
                 }
 
                 _r.OnReportStart();
+                // Cancel (or Stop) in ReportStart ends the report before its data source is opened: no pages.
+                if (_r._stop) return;
                 try
                 {
                     _cursor = RecordCursor.Open(_r.DataSource, _r.DataMember);
