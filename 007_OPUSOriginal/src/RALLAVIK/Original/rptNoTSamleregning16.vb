@@ -1,19 +1,15 @@
 Imports OPUS.Original
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports DataDynamics.ActiveReports.Toc
 Imports System.Drawing.Text
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Class rptNoTSamleregning16
     Inherits DataDynamics.ActiveReports.ActiveReport
 
-    Public WithEvents Detail As DataDynamics.ActiveReports.Detail
-    Friend WithEvents lblPeriod As DataDynamics.ActiveReports.Label
 
-    Public ID As Long
-    Public InsuranceSystem As Integer
 
     Private Sub Detail_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail.Format
         If BNum(ID) = 0 = True Then Exit Sub
@@ -45,7 +41,7 @@ Partial Public Class rptNoTSamleregning16
 Run:
 
         Dim intYear As Integer
-        intYear = Integer.Parse(InsuranceSystem.ToString.Substring(2, 4))
+        intYear = Integer.Parse(InsuranceSystem.ToString.Substring(0, 4))
 
         ' The backslash makes ActiveReports nest the bookmark, so the period and ID entry sits
         ' under its scheme-year entry in the table of contents.

@@ -5,10 +5,10 @@ Imports OPUS.Original
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports ADODB
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports System.Resources
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 
 	Public Class rptTimePriser
 		Inherits ActiveReport
@@ -292,9 +292,9 @@ Namespace Global.RALLAVIK.Original
             Me.txtHeader.Text = _header
 
             ' Set the text of the header fields to the text
-            Me.lblText.Text = Properties.Resources.ResText_Text
-            Me.lblAmount.Text = Properties.Resources.ResText_Amount
-            Me.lblName.Text = Properties.Resources.ResText_Name
+            Me.lblText.Text = OPUS.UI.General.Properties.Resources.ResText_Text
+            Me.lblAmount.Text = OPUS.UI.General.Properties.Resources.ResText_Amount
+            Me.lblName.Text = OPUS.UI.General.Properties.Resources.ResText_Name
 
             ' Set the repeat properties of the report settings
             Me.GroupDetail.CanShrink = True

@@ -1,0 +1,81 @@
+Imports System.Linq
+Imports DataDynamics.ActiveReports
+Imports OPUS.Original
+Imports Xunit
+
+' Reports (ActiveReports stand-in): one report of each country family run through its own event code.
+Public Class ReportFamilyTests
+
+    Private Shared Function PageTexts(ByVal rpt As ActiveReport) As String()
+        Return rpt.Document.Pages.Cast(Of Document.Page)().SelectMany(Function(p) p.Texts).Select(Function(t) t.Text).ToArray()
+    End Function
+
+    ' Norway (HELFO): the collective claim of 2016 bookmarks itself under its scheme year (rptNoTSamleregning16.Detail_Format).
+    <Fact>
+    Public Sub HelfoCollectiveClaimBookmarksUnderItsSchemeYear()
+        Dim rpt As New rptNoTSamleregning16(201601)
+        rpt.ID = 42
+        rpt.Run()
+        Assert.Equal(1, rpt.Document.Bookmarks.Count)
+        Assert.StartsWith("Samleregning HELFO 2016\Periode ", rpt.Document.Bookmarks(0).Label)
+        Assert.EndsWith(" - ID 42", rpt.Document.Bookmarks(0).Label)
+
+        ' A scheme code the form does not know gets no bookmark.
+        Dim other As New rptNoTSamleregning16(200801)
+        other.ID = 42
+        other.Run()
+        Assert.Equal(0, other.Document.Bookmarks.Count)
+    End Sub
+
+    ' Iceland: the treatment invoice bookmarks the patient with its total and ID (rptIsTReikningur.Detail_Format).
+    <Fact>
+    Public Sub IcelandicTreatmentInvoiceBookmarksPatientTotalAndId()
+        Dim rpt As New rptIsTReikningur()
+        rpt.lblName.Text = "Jon Jonsson"
+        rpt.txtSumTotal.Text = "12 500"
+        rpt.ID = "7"
+        rpt.Detail.Tag = "Reikningar"
+        rpt.Run()
+        Assert.Equal("Reikningar\Jon Jonsson , kr 12 500 - ID 7", rpt.Document.Bookmarks(0).Label)
+        Assert.Contains("Jon Jonsson", PageTexts(rpt))
+    End Sub
+
+    ' Finland: the prescription's first page is titled in the language chosen (rptFPrescription.PageHeader_Format).
+    <Fact>
+    Public Sub FinnishPrescriptionTitlesItsFirstPageInTheChosenLanguage()
+        Dim fi As New rptFPrescription()
+        fi.Run()
+        Assert.Contains("LÄÄKEMÄÄRÄYS", PageTexts(fi))
+        Assert.Contains("Osa 1", PageTexts(fi))
+
+        Dim sv As New rptFPrescription()
+        sv.bSwedish = True
+        sv.Run()
+        Assert.Contains("RECEPT", PageTexts(sv))
+        Assert.Contains("Del 1", PageTexts(sv))
+    End Sub
+
+    ' Sweden: the turnover survey prints the rows of its grid (a small DataTable) into its column text boxes, one row per
+    ' record (rptTurnover.ReportStart/FetchData).
+    <Fact>
+    Public Sub TurnoverReportPrintsTheRowsOfItsGrid()
+        Dim table As New System.Data.DataTable()
+        table.Columns.Add("Namn", GetType(String))
+        table.Columns.Add("Belopp", GetType(Decimal))
+        table.Rows.Add("Andersson", 1250D)
+        table.Rows.Add("Berg", 830.5D)
+        Using form As New System.Windows.Forms.Form()
+            Dim grid As New C1.Win.C1TrueDBGrid.C1TrueDBGrid()
+            form.Controls.Add(grid)
+            grid.DataSource = table
+            form.CreateControl()
+            Dim rpt As New rptTurnover(grid, "Omsättning")
+            rpt.Run()
+            Dim texts = PageTexts(rpt)
+            Assert.Contains("Omsättning", texts)
+            Assert.Contains("Andersson", texts)
+            Assert.Contains("Berg", texts)
+        End Using
+    End Sub
+
+End Class
