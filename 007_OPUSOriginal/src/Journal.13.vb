@@ -105,12 +105,6 @@ Partial Public Class Journal
 
     End Sub
 
-    Private Sub ClearData()
-        ClearPicture()
-        ResetTags()
-        SetDirtyFalse()
-        UnSelectTeeth()
-    End Sub
 
     Private Sub SelectGridRows()
         For Each r As DataGridViewRow In DV.Rows
@@ -128,8 +122,5 @@ Partial Public Class Journal
         DV.ClearSelection()
     End Sub
 
-    Private Sub UnSelectTeeth()
-        ResetChosenTeeth()
-    End Sub
 
 End Class

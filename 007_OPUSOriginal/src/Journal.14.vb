@@ -142,40 +142,6 @@ Partial Public Class Journal
                         clsAudit.AuditSeverity.Medium, "Insert File Item " & eventArgs.FileData.GetFullName, False)
     End Sub
 
-    Private Sub FileDeleted(ByVal eventSender As Object, ByVal eventArgs As FileChangeEventArgs)
-        UserMessage.ShowInformation(String.Format(OPUS.BusinessLogic.Properties.Resources.FileControllerFileDeleted, eventArgs.FileData.FileTitle))
-        Dim event_Renamed As Main.AuditEvent
-        Dim strText As String
-
-        ' Permanent and ordinary deletions get different audit events so the trail can tell them
-        ' apart.
-        If eventArgs.PermanentDelete Then
-            event_Renamed = Main.AuditEvent.DeleteFileHandlingPermanently
-            strText = "Delete file item permanently " & eventArgs.FileData.FileTitle
-        Else
-            event_Renamed = Main.AuditEvent.DeleteFileHandling
-            strText = "Delete file item " & eventArgs.FileData.FileTitle
-        End If
-        Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, _
-                        clsAudit.AuditTable.NoTable, eventArgs.FileData.DentalRecordID, 0, _
-                        OPUS.Original.clsAudit.AuditType.NoType, event_Renamed, _
-                        clsAudit.AuditSeverity.Medium, strText, False)
-
-        ' A second audit record is written only when the deletion bypassed the usual rule with a
-        ' reason.
-        If eventArgs.HasBypassReason Then
-            event_Renamed = Main.AuditEvent.DeleteFileHandlingReason
-            strText = String.Format("{0}: {1}", OPUS.UI.Main.Properties.Resources.frmPatientBase_Reason, eventArgs.ReasonText)
-            ' Keeps the reason audit text at 255 characters at most.
-            If strText.Length > 255 Then
-                strText = strText.Substring(0, 255)
-            End If
-            Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, _
-                    clsAudit.AuditTable.NoTable, eventArgs.FileData.DentalRecordID, 0, _
-                    OPUS.Original.clsAudit.AuditType.NoType, event_Renamed, _
-                    clsAudit.AuditSeverity.Medium, strText, False)
-        End If
-    End Sub
 
     Private Sub AllFilesSaved(ByVal eventSender As Object, ByVal eventArgs As FilesSavedEventArgs)
         Try
@@ -196,11 +162,6 @@ Partial Public Class Journal
 #End Region
 
 
-    Private Sub FilesColPopup()
-
-        FilesColPopup_GeneralJournalRecord()
-
-    End Sub
 
     Private Sub StatusColorPopup()
         ' Converts the screen mouse position to form coordinates so the menu opens at the cursor.
@@ -214,69 +175,6 @@ Partial Public Class Journal
         Application.DoEvents()
     End Sub
 
-    Private Sub mnuRecall_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Try
-            Dim ds_temp As DataSet
-            ' Company-specific texts are read for the active business; otherwise business 0
-            ' supplies the shared texts. Report text ID 460 is used in both cases.
-            If OpusGlobal.Instance.ActiveBusiness.UseCompanySpecificReportTexts OrElse (OpusGlobal.Instance.App.MinorType = OPUS.Main.MinorApplicationType.ReportText AndAlso UpgradeSupport.OpusLang = 0) Then
-                ds_temp = OpusGlobal.Instance.MainWebService.GetReportTexts(OpusGlobal.Instance.ActiveBusiness.BLID, 460)
-            Else
-                ds_temp = OpusGlobal.Instance.MainWebService.GetReportTexts(0, 460)
-            End If
-
-            ' With no text rows nothing is printed or recorded, whichever answer the user gives.
-            If ds_temp.Tables("rptTekster").Rows.Count < 1 Then
-                If UserMessage.ShowQuestion(Me, ProjectResources.frmPrintRecallCardFromJournal_errMess) = System.Windows.Forms.DialogResult.Yes Then
-                    Exit Sub
-                End If
-            Else
-                Dim patientName As String
-                patientName = OpusGlobal.Instance.ActiveCustomer.DisplayedName
-                Dim response As DialogResult
-                response = UserMessage.ShowQuestion(Me, String.Format(ProjectResources.frmJournalRecallConfirmation, patientName))
-                If response = Windows.Forms.DialogResult.Yes Then
-
-                    Dim args As New OpenRecallFromJournalEventArgs
-                    Dim strHeader As String
-                    Dim strText As String
-
-
-                    ' Only the first text row supplies the header and message.
-                    strHeader = NotDBNullString(ds_temp.Tables("rptTekster").Rows(0).Item("Overskrift"))
-                    strText = NotDBNullString(ds_temp.Tables("rptTekster").Rows(0).Item("Tekst"))
-                    args.ds = ds_temp
-                    args.dataMember = "rptTekster"
-                    args.postageLetter = False
-                    args.postagePaid = False
-                    args.headerText = strHeader
-                    args.messageText = strText
-
-                    MessageBroker.Instance.PostMessage(Me, args)
-
-                    ' After the recall print request is posted, an entry with code 22602 and
-                    ' status "U" is added to the patient record, stamped with today's date.
-                    Dim dataRecord As OPUS.Data.Main.DataRecord = New OPUS.Data.Main.DataRecord
-                    dataRecord = New OPUS.Data.Main.DataRecord
-                    dataRecord.Code = 22602
-                    dataRecord.CodeX = Nothing
-                    dataRecord.Status = "U"
-                    dataRecord.BusinessLicenseID = OpusGlobal.Instance.ActiveBusiness.BLID
-                    dataRecord.CustomerID = OpusGlobal.Instance.ActiveCustomer.ActorID
-                    dataRecord.EmployeeLicenseID = OpusGlobal.Instance.ActiveEmployee.ELID
-                    dataRecord.RecordText = ProjectResources.strJournalRecallRow + " " + Today.ToShortDateString
-                    dataRecord.Invoiced = False
-                    dataRecord.Amount = Nothing
-                    Dim dataSet_temp As New DataSet
-                    OpusGlobal.Instance.InsertRecord(Me, dataRecord)
-                    OpusGlobal.Instance.DoRefreshDentalForms(Nothing)
-                End If
-            End If
-
-        Catch ex As Exception
-            Throw ex
-        End Try
-    End Sub
     Private Sub GetReport_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim args As New OpenDynamicPrintoutEventArgs
 
@@ -288,124 +186,9 @@ Partial Public Class Journal
         End If
     End Sub
 
-    Private Sub RemoveReport_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If UserMessage.ShowWarningQuestionOKCancel(Me, ProjectResources.strRemoveReportQuestion) = System.Windows.Forms.DialogResult.OK Then
-            SlettLinje()
-        End If
-    End Sub
 
 #Region " extracted methods "
 
-    Private Sub FilesColPopup_GeneralJournalRecord()
-
-        Dim selectionIsViewable As Boolean = False
-        Dim selectionIsEditable As Boolean = False
-        selectionIsViewable = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.DentalRecord, Main.Permission.Administrate)
-        selectionIsEditable = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.AddFileHandling, Main.Permission.Administrate)
-
-        ' 32003 - Erstatningssak
-        ' 32004 - Egen rm.sak
-        Dim sbdApprovalDate As Date
-        Dim journalDate As Date
-        Dim journalDateDateOnly As Date
-        Dim journalDateNextDay As Date
-
-        ' Entries with code 32003 or 32004 keep the view right given by the DentalRecord
-        ' permission; other entries lose it below.
-        If CType(objJr.rs.Fields("Kode").Value <> 32003 And objJr.rs.Fields("Kode").Value <> 32004, Boolean) Then
-            If selectionIsViewable And Not objNet.Utg1 = 4 Then
-
-                sbdApprovalDate = DataKonv.IkkeNullDato(objJr.rs.Fields("SignDato").Value)
-                journalDate = DataKonv.IkkeNullDato(objJr.rs.Fields("Dato").Value)
-                ' Strips the time of day, e.g. 14.03 10:45 becomes 14.03 00:00, so an entry from
-                ' any earlier day counts as older than today.
-                journalDateDateOnly = Date.Parse(journalDate.ToShortDateString)
-                journalDateNextDay = DateAdd(DateInterval.Day, 1, journalDateDateOnly)
-
-                ' A signed entry or one from an earlier day may no longer have its files changed
-                ' through this menu.
-                If sbdApprovalDate <> Date.MinValue Or Date.Today > journalDateDateOnly Then
-                    selectionIsViewable = False
-                End If
-
-                If JOURNAL1.RolledBackRecord(objJr.rs.Fields("ID").Value) Then
-                    selectionIsViewable = False
-                End If
-            End If
-        End If
-
-        Dim fileItems As New List(Of Guid)
-
-        Dim lstParams As New List(Of SqlParameter)
-        Dim dbFactory As New DatabaseFactory
-        Try
-
-            If fileController.UsingStreamingAccess() Then
-                _sqlTransaction = Connection.StartTransactionIntegratedSecurity
-            Else
-                _sqlTransaction = Connection.StartTransaction
-            End If
-
-            ' Parse throws if ID is null, and the exception reaches the outer catch.
-            Dim journalid As Long
-            journalid = Long.Parse(objJr.rs.Fields("ID").Value.ToString)
-
-            If journalid > -1 Then
-                lstParams.Add(New SqlParameter("JournalId", journalid))
-                Try
-                    Dim ds As DataSet = dbFactory.ExecuteDataSet("SELECT * FROM FileItem INNER JOIN lnkDentalRecordFileItem ON FileGUID = FileItemGUID " & _
-                                                                 "WHERE lnkDentalRecordFileItem.Journal_ID = @JournalId order by FileTitle", _
-                                                                 _sqlTransaction, lstParams, Nothing, 30, CommandType.Text)
-
-                    For Each r As DataRow In ds.Tables("Table").Rows
-                        fileItems.Add(Guid.Parse(r.Item("FileItemGUID").ToString))
-                    Next
-                    _sqlTransaction.Commit()
-                Catch ex As Exception
-                    _sqlTransaction.Rollback()
-                    Throw ex
-                End Try
-            End If
-
-            ' Commit and Rollback leave a SqlTransaction's Connection as Nothing, so this check
-            ' detects that the first transaction was used and starts a fresh one for the file
-            ' controller; when journalid is -1 or less the first transaction is still open and is
-            ' passed on as is.
-            If _sqlTransaction.Connection Is Nothing Then
-                If fileController.UsingStreamingAccess() Then
-                    _sqlTransaction = Connection.StartTransactionIntegratedSecurity
-                Else
-                    _sqlTransaction = Connection.StartTransaction
-                End If
-            End If
-
-            ' The file controller works in this transaction: FileSaved inserts its links into it
-            ' and AllFilesSaved commits or rolls it back.
-            fileController.SetTransactionContext(_sqlTransaction)
-            fileController.FileCopyMode = FileCopyMode.WithRelationship
-            fileController.AllowFileDeletionWithoutTodaysCode = OpusGlobal.Instance.Permission.HasAccess(Main.Entity.DeleteFile, Main.Permission.Administrate)
-            mnuFileHandler = fileController.GetContextMenu(fileItems, selectionIsViewable, selectionIsEditable)
-            mnuFileHandler.Show(Me, PointToClient(New Point(System.Windows.Forms.Control.MousePosition.X, System.Windows.Forms.Control.MousePosition.Y)))
-
-            ' A null SBID is passed to the controller as -1.
-            If Not IsDBNull(objJr.rs.Fields("SBID").Value) Then
-                fileController.JournalSBID = CInt(objJr.rs.Fields("SBID").Value)
-            Else
-                fileController.JournalSBID = -1
-            End If
-
-            fileController.JournalDate = objJr.rs.Fields("Dato").Value
-
-
-        Catch ex As Exception
-            ' Any failure here is swallowed after the rollback, so no menu is shown and the user
-            ' gets no message.
-            _sqlTransaction.Rollback()
-        End Try
-
-        System.Windows.Forms.Application.DoEvents()
-
-    End Sub
 
 #End Region
 
@@ -426,29 +209,6 @@ Partial Public Class Journal
 
 #Region " Event actions "
 
-    Private Sub EPrescriptionColPopup()
-        Try
-            Dim agent As New HealthCareAgent
-            ' The personal number is passed without dashes.
-            agent.PersonalNumber = OpusGlobal.Instance.ActiveEmployee.DisplayedPersonalNo.Replace("-", "")
-
-
-            Dim userHasWriteAccess As Boolean = OpusGlobal.Instance.Permission.HasAccess(Main.Entity.EPrecription, Main.Permission.Administrate)
-            ' Three slots; only the first two are filled here.
-            Dim serviceParameters(2) As Object
-            serviceParameters(0) = ExternalServiceTypeID.EPrecription
-            serviceParameters(1) = agent
-            mnuEreceptHandler = externalServiceController.GetContextMenu(serviceParameters, userHasWriteAccess)
-            ' The controller may return no menu, in which case nothing is shown.
-            If (Not mnuEreceptHandler Is Nothing) Then
-                mnuEreceptHandler.Show(Me, PointToClient(New Point(System.Windows.Forms.Control.MousePosition.X, System.Windows.Forms.Control.MousePosition.Y)))
-            End If
-        Catch ex As Exception
-            ' Errors are only written to the console; the user sees nothing.
-            Console.WriteLine(ex.Message)
-        End Try
-        System.Windows.Forms.Application.DoEvents()
-    End Sub
 
 #End Region
 

@@ -15,31 +15,8 @@ Imports ADODB
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
 
-    Private Sub mnuShowTreatmentRequest_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' The ID comes from the record currently positioned in objJr.rs.
-        Dim treatmentRequestID As Int32 = CInt(objJr.rs.Fields("ID").Value)
-        Dim treatmentRequest As TreatmentRequest = New TreatmentRequestController().GetTreatmentRequestByRecordId(treatmentRequestID)
-        Dim eventArg As New OpenTreatmentRequestEventArgs
-        eventArg.Mode = RemittanceFormModesEnum.ViewingOnly
-        eventArg.tr = treatmentRequest
-        MessageBroker.Instance.PostMessage(Me, eventArg, MessageQueues.General)
-    End Sub
 
-    Private Sub mnuTreatmentRequest_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim eventArg2 As New OpenTreatmentRequestEventArgs
-        eventArg2.Mode = RemittanceFormModesEnum.Create
-        MessageBroker.Instance.PostMessage(Me, eventArg2, MessageQueues.General)
-    End Sub
 
-    Private Sub mnuJournalPrintAnonymous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim rptJournal As New frm_rptJournal
-        ' Both anonymising settings are set before the dialog opens.
-        rptJournal.chkAnonymize_Journal.CheckState = CheckState.Checked
-        rptJournal.IsAnonymousInSupportView = True
-        rptJournal.ShowDialog()
-        ' Runs only after the modal report dialog has closed.
-        DeselectGridRows()
-    End Sub
 
     Private Sub _cmdQulan_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdQulan.MouseUp
         ' MousePosition is in screen coordinates, so it is converted to form coordinates before
@@ -47,113 +24,8 @@ Partial Public Class Journal
         mnuEQulan.Show(Me, Me.PointToClient(New Point(MousePosition.X, MousePosition.Y)))
     End Sub
 
-    Private Function eQulanLogin(ByRef eQulanService As OPUS.BusinessLogic.ServiceEQulan.eQulanOpusPortTypeClient) As String
-        Dim username As String = OpusGlobal.Instance.ActiveUser.UserName
-        Dim personalIdentityNumber As String = OpusGlobal.Instance.ActiveUser.PersonalIdentityNumber
-        ' "0" means no session. The same value comes back when the user has no personal identity
-        ' number, so callers need only test for "0".
-        Dim sessionId As String = "0"
 
-        If personalIdentityNumber <> "" Then
-            sessionId = eQulanService.Login(username, personalIdentityNumber)
-            ' The service returns "0" when login fails.
-            If sessionId = "0" Then
-                ' The message shows both the user name and the identity number that were sent.
-                UserMessage.ShowInformation(String.Format(ProjectResources.eQulanErrorLogin, username, personalIdentityNumber))
-            End If
-        Else
-            UserMessage.ShowInformation(ProjectResources.eQulanErrorLogin1)
-        End If
 
-        Return sessionId
-    End Function
-
-    Private Sub mnuEQulanOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            Dim eQulanService As New BusinessLogic.ServiceEQulan.eQulanOpusPortTypeClient()
-            Dim sessionId As Object = eQulanLogin(eQulanService)
-
-            If Not sessionId = "0" Then
-                Dim urlResult As BusinessLogic.ServiceEQulan.eQulanOpus_Url = eQulanService.SSOUrl(sessionId)
-                If urlResult.success Then
-                    ' The version check runs after the URL was fetched. The embedded browser
-                    ' window is opened only on IE 10 or later, with emulation set first.
-                    If OpusGlobal.Instance.GetInstalledIEVersion.Major < 10 Then
-                        UserMessage.ShowError(ProjectResources.Equlan_Error_Must_Install_IE_Browser_V10_Or_Higher)
-                        Return
-                    End If
-                    OpusGlobal.Instance.ManageIEBrowserEmulation()
-                    BusinessLogic.Facade.ExternalServices.CreateBrowserWindow(urlResult.url, "eQulan", 1200, 800)
-
-                Else
-                    UserMessage.ShowError(urlResult.error_message)
-                End If
-            End If
-        Catch ex As Exception
-            UserMessage.ShowError("eQulan error: " & ex.Message)
-        End Try
-    End Sub
-
-    Private Sub mnuEqulanPatient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-        Try
-            Dim eQulanService As New BusinessLogic.ServiceEQulan.eQulanOpusPortTypeClient()
-            Dim sessionId As Object = eQulanLogin(eQulanService)
-
-            If Not sessionId = "0" Then
-                Dim urlResult As BusinessLogic.ServiceEQulan.eQulanOpus_Url = eQulanService.DeviationUrl(sessionId)
-                If urlResult.success Then
-                    If OpusGlobal.Instance.GetInstalledIEVersion.Major < 10 Then
-                        UserMessage.ShowError(ProjectResources.Equlan_Error_Must_Install_IE_Browser_V10_Or_Higher)
-                        Return
-                    End If
-                    OpusGlobal.Instance.ManageIEBrowserEmulation()
-                    BusinessLogic.Facade.ExternalServices.CreateBrowserWindow(urlResult.url, "eQulan", 1200, 800)
-
-                    Dim deviationData As BusinessLogic.ServiceEQulan.eQulanOpus_Deviation
-                    deviationData = eQulanService.DeviationData(sessionId)
-
-                    ' The highest RefTBID among Kode 22650 rows is the newest incident already
-                    ' recorded. It is taken over every patient's rows, because the query has no
-                    ' PID filter.
-                    Dim oldJournalID As Integer = DatabaseFactory.ExecuteScalar("SELECT ISNULL(MAX(RefTBID),0) FROM Journal WHERE Kode = " & 22650, Nothing, Nothing)
-
-                    ' A row is added only for an incident number above every stored one. If the
-                    ' highest stored is 41, incident 42 adds a row, while 41 or lower adds
-                    ' nothing, so reopening the menu does not duplicate the entry.
-                    If deviationData.id > oldJournalID Then
-
-                        Dim rsDB As New ADODB.Recordset
-                        ' The 0=1 filter opens an empty, updatable recordset that carries the
-                        ' Journal columns, so AddNew can build one row.
-                        rsDB.Open("SELECT TOP 1 * FROM Journal WHERE 0=1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
-                        rsDB.AddNew()
-                        rsDB.Fields("Tekst").Value = "Avvikelse registrerad i eQulan. Ärendenummer: " & deviationData.id
-                        rsDB.Fields("BID").Value = pubWID
-                        rsDB.Fields("RID").Value = pubCID
-                        rsDB.Fields("PID").Value = GLBPID
-                        rsDB.Fields("Dato").Value = Now
-                        ' This Kode must stay equal to the one in the MAX query above, or the
-                        ' duplicate check stops seeing these rows.
-                        rsDB.Fields("Kode").Value = CShort(22650)
-                        rsDB.Fields("RefTBID").Value = deviationData.id
-                        rsDB.Fields("Hon").Value = 0
-                        rsDB.Fields("Status").Value = "U"
-                        rsDB.Fields("User_ID").Value = OpusGlobal.Instance.ActiveUser.UserID
-                        rsDB.Fields("Fakturert").Value = 1
-                        rsDB.Update()
-                        rsDB.Close()
-                        ' Reloads the grid so the new row is visible.
-                        VelgFraBase(True, False)
-                    End If
-                Else
-                    UserMessage.ShowError(urlResult.error_message)
-                End If
-            End If
-        Catch ex As Exception
-            UserMessage.ShowError("eQulan error: " & ex.Message)
-        End Try
-    End Sub
 
     Private Sub CreateJournalTextRow(sender As Object, e As EventArgs)
         Try
@@ -177,25 +49,6 @@ Partial Public Class Journal
         sqlExecute(sqlStmt, lngUpdated, True)
     End Sub
 
-    Private Sub ReverseTextComments(ByVal id As Integer)
-        Dim blnResult As Boolean
-        Dim lngRef As Long
-        Dim textCommentsController As New JournalController()
-        Dim selectedRowsDS As New DataSet
-        Try
-            selectedRowsDS = textCommentsController.GtalsaNixTextCommentByID(id)
-            If selectedRowsDS.Tables(0).Rows.Count > 0 Then
-                For Each row As DataRow In selectedRowsDS.Tables(0).Rows
-                    ' Each comment row is handled on its own, so a failure partway leaves earlier
-                    ' rows already processed.
-                    JOURNAL1.pAterforJournal(CInt(row("ID")), blnResult, lngRef, Nothing, -1)
-                Next
-            End If
-        Catch ex As Exception
-            ErrMod.VisErr(Me, ex, "CreateJournalTextRow")
-        End Try
-
-    End Sub
 
     ''' <summary>
     ''' This x-ref between the tables is used in identifying the invoice ID
@@ -264,20 +117,8 @@ Partial Public Class Journal
 
     End Sub
 
-    Private Function AuditRegisterDialoguePrinted()
 
-        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.JournalRegisterDialoguePrinted, Global.Opus.Main.AuditSeverity.Nothing, "Register dialogue printed", False))
-    End Function
 
-    Private Function AuditRegisterRemittancePrinted()
-
-        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.Registerskickatremissblankett, Global.Opus.Main.AuditSeverity.Nothing, "Register remittance printed", False))
-    End Function
-
-    Private Function AuditRegisterRemittanceResponsePrinted()
-
-        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.JournalRegisterRemittanceResponsePrinted, Global.Opus.Main.AuditSeverity.Nothing, "Register remittance response printed", False))
-    End Function
 
     Private Function HasNoRows() As Boolean
         Try
@@ -346,84 +187,10 @@ Partial Public Class Journal
         End Try
     End Sub
 
-    Public Sub OpenDeviation(ByVal journalId As Integer)
-        Dim opendeviationEventArgs As New OpenDeviationEventArgs(journalId)
-        MessageBroker.Instance.PostMessage(Me, opendeviationEventArgs, MessageQueues.General)
-        ' Saved is read as soon as PostMessage returns. The handler must therefore have set it by
-        ' then, or no row is written.
-        If opendeviationEventArgs.Saved Then
-            Dim rsDB As New ADODB.Recordset
-            rsDB.Open("SELECT TOP 1 * FROM Journal WHERE ID = " & journalId, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
-            ' Replaces the whole text of the existing row with the deviation text.
-            rsDB.Fields("Tekst").Value = "Avvikelse registrerad. " & opendeviationEventArgs.DeviationText
-            rsDB.Update()
-            rsDB.Close()
-            VelgFraBase(True, False)
-        End If
-    End Sub
-
-    Private Sub mnuDeviation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        OpenDeviation(IkkeNullTall(objJr.rs.Fields("ID").Value))
-    End Sub
-
-    Private Sub mnuNewDeviation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        NewDeviation()
-    End Sub
 
 
-    Public Sub NewDeviation()
-        ' Journal ID 0 opens the deviation view for a new deviation, not an existing one.
-        Dim opendeviationEventArgs As New OpenDeviationEventArgs(0)
-        MessageBroker.Instance.PostMessage(Me, opendeviationEventArgs, MessageQueues.General)
-        If opendeviationEventArgs.Saved Then
-            Dim deviationController As New BusinessLogic.Controllers.DeviationController
 
-            Dim rsDB As New ADODB.Recordset
-            rsDB.Open("SELECT TOP 1 * FROM Journal WHERE 0=1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
-            rsDB.AddNew()
-            rsDB.Fields("Tekst").Value = "Avvikelse registrerad: " & opendeviationEventArgs.DeviationText
-            rsDB.Fields("BID").Value = pubWID
-            rsDB.Fields("RID").Value = pubCID
-            rsDB.Fields("PID").Value = GLBPID
-            rsDB.Fields("Dato").Value = Now
-            rsDB.Fields("Kode").Value = CShort(22701)
-            rsDB.Fields("Hon").Value = 0
-            rsDB.Fields("Status").Value = "U"
-            rsDB.Fields("User_ID").Value = OpusGlobal.Instance.ActiveUser.UserID
-            rsDB.Fields("Fakturert").Value = 1
-            rsDB.Update()
-            ' The generated ID must be read after Update and before Close. SetRecordID below needs
-            ' it to link the deviation to this journal row.
-            Dim recid As Integer = IkkeNullTall(rsDB.Fields("ID").Value)
-            rsDB.Close()
-            deviationController.SetRecordID(opendeviationEventArgs.DeviationGUID, recid)
-            VelgFraBase(True, False)
-        End If
-    End Sub
 
-    Private Sub ShowPrescription(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Try
-            Dim ec = New BusinessLogic.Controllers.ExternalUserController()
-            ' The password is passed on in its encrypted form and is not decrypted here.
-            Dim EncryptedPassword As Object = ec.GetEncryptedPassword(OpusGlobal.Instance.ActiveUser.UserID)
-
-            Dim NorwayFMHelper As New Rallavik.UI.Main.Helper.EPrescriptionNorwayFMHelper
-
-            Dim FMOrganization As BusinessLogic.Entities.Eprescription.FMOrganization = NorwayFMHelper.GetFMOrganization
-
-            Dim ea As New BusinessLogic.EventArg.OpenView.OpenEprescriptionNorwayEventArgs()
-            ea.EprescriptionController = New BusinessLogic.Controllers.EprescriptionController(New Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter())
-            ea.PatientRow = OpusGlobal.Instance.ActiveCustomer.drActor
-            ea.UserName = OpusGlobal.Instance.ActiveUser.UserName
-            ea.UserPassword = EncryptedPassword
-            ea.RecordID = CInt(objJr.rs.Fields("ID").Value)
-            ea.HerId = FMOrganization.HerId
-            BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(Me, ea, BusinessLogic.Coordinators.MessageQueues.General)
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
-
-    End Sub
 
 End Class

@@ -44,6 +44,7 @@ Partial Public Class Journal
             m_vb6FormDefInstance = Value
         End Set
     End Property
+
 #End Region
 
     ''' <summary>
@@ -124,17 +125,6 @@ Partial Public Class Journal
 
 #Region "Events for Subscriptions"
 
-    Private Sub MenuEndSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-        Dim linkedTBID As Integer = DataKonv.IkkeNullInteger(objJr.rs.Fields("RefTBID").Value)
-        Dim subscriptionId As Integer = DataKonv.IkkeNullInteger(objJr.rs.Fields("AID").Value)
-
-        Dim subscriptionHelper As New SubscriptionFunctions
-        If subscriptionHelper.EndSubscriptionForMessageId(Me, linkedTBID, subscriptionId) Then
-            ' The dental forms are refreshed only when the subscription was actually ended.
-            OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
-        End If
-    End Sub
 
 #End Region
 
@@ -147,27 +137,6 @@ Partial Public Class Journal
 
     End Sub
 
-    Private Sub BypassTodaysCode(ByVal sender As Object, ByVal e As BusinessLogic.EventArg.BypassTodaysCodeArgs)
-
-        Dim userDiag As New OPUS.UI.Main.frmDeletePermanentReason
-
-        If userDiag.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-
-            Dim userText As String = userDiag.txtReason.Text
-
-            ' The reason must be 20 to 255 characters inclusive. Otherwise e.Verified is left
-            ' untouched, so the caller sees it as not verified. Cancelling the dialog shows no
-            ' message at all.
-            If userText.Length >= 20 AndAlso userText.Length <= 255 Then
-                e.Verified = True
-                e.ReasonText = userText
-            Else
-                UserMessage.ShowError("Not verified, try again!")
-            End If
-        End If
-
-
-    End Sub
 
     Private Function AskAboutTodaysCode(ByVal msg As String, Optional ByVal uniqueCode As Integer = 0) As Boolean
 
@@ -199,11 +168,6 @@ Partial Public Class Journal
 
 #Region "Verify passord"
 
-    Private Sub VerifyUserPassword(ByVal sender As Object, ByVal e As BusinessLogic.EventArg.VerifyPasswordArgs)
-        ' The password checked is the worker password of the employee that provides for the row's
-        ' SBID.
-        e.PasswordVerified = CheckPassword(OPUS_PW_Type.cPW_Worker, GetProviderEmployeeID(e.JournalSBID))
-    End Sub
 
 #End Region
 
@@ -260,28 +224,9 @@ Partial Public Class Journal
 
 #Region "The Dental technichian Legecheck"
 
-    Private Function IsExportedInvoiceRow(id As Integer) As Boolean
-
-        Dim controller As New BusinessLogic.Controllers.JournalController()
-        Dim journalRow As DataRow = controller.GtalsaNixRow(id)
-        ' Only Kode 22000 rows can count as exported invoice rows; every other row returns False.
-        If journalRow("Kode") = 22000S Then
-            Dim invoiceID As Integer = DataKonv.IkkeNullInteger(journalRow("FaktId"))
-            Return BusinessLogic.Facade.Economy.InvoiceExport.IsInvoiceExported(invoiceID)
-        End If
-
-        Return False
-
-    End Function
 
 #End Region
-    Private Function IsInvoiceExported(invoiceRow As DataRow) As Boolean
-        Return CShort(invoiceRow("PurreStatus")) = InvoiceStatus.Sent
-    End Function
 
-    Private Function IsMainInvoice(invoiceRow As DataRow) As Boolean
-        Return CShort(invoiceRow("Type")) = DbInvoice.InvoiceType.MainInvoice
-    End Function
 
 
 #Region "Ereseptrutiner - Norge"
@@ -300,42 +245,6 @@ Partial Public Class Journal
 #End Region
 #Region "Søknadsfunctions"
 
-    Private Sub mnuSjukraApplicationItem_Click(sender As Object, e As System.EventArgs)
-        Dim journalIds = GetSelectedRowsApplication()
-        If journalIds.Count = 0 Then
-            UserMessage.ShowWarning(ProjectResources.Journal_MissingSelectedPlannedTreatment)
-            Return
-        End If
-
-        Dim clickedItem = DirectCast(sender, MenuItem)
-
-        Dim applicationType As BusinessLogic.Enums.SjukraApplicationType
-
-        ' Menu items are told apart by their Name, so renaming one in the designer changes its
-        ' type. Any other sender falls through to KäkkirugiBehandling.
-        If clickedItem.Name = "mnuSjukraApplication1" Then
-            applicationType = BusinessLogic.Enums.SjukraApplicationType.KortTidTandVård
-
-        ElseIf clickedItem.Name = "mnuSjukraApplication2" Then
-            applicationType = BusinessLogic.Enums.SjukraApplicationType.UtvidadVård
-
-        ElseIf clickedItem.Name = "mnuSjukraApplication3" Then
-            applicationType = BusinessLogic.Enums.SjukraApplicationType.KäkOrtopedisk
-
-        ElseIf clickedItem.Name = "mnuSjukraApplication4" Then
-            applicationType = BusinessLogic.Enums.SjukraApplicationType.PlastiskKirurgi
-        Else
-            applicationType = Enums.SjukraApplicationType.KäkkirugiBehandling
-        End If
-
-        Dim applicationArgs As New Rallavik.BusinessLogic.EventArg.OpenSjukraApplicationEventArgs()
-        applicationArgs.ApplicationType = applicationType
-        applicationArgs.ApplicationId = -1
-        applicationArgs.JournalIds = journalIds
-
-        OpenApplication(sender, applicationArgs)
-
-    End Sub
 
 #Region "Helper Funtions"
     Private Sub DeleteJournalRecordAndApplication(id As Integer)
@@ -381,31 +290,6 @@ Partial Public Class Journal
 #End Region
 
 #Region "Signerings funksjoner"
-    Private Sub mnuSignWithSignpad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-        Dim signaturedeviceTable As DataSet = (New DataAccess.Main.BusinessFetcher()).GetSignatureDeviceForBusiness(_opusGlobal.ActiveBusiness.ActorID, _opusGlobal.ActiveComputer.ComputerID)
-
-        ' Without a signature device registered for this business and computer, the menu does
-        ' nothing and shows no message.
-        If signaturedeviceTable.Tables(0).Rows.Count = 0 Then
-            Exit Sub
-        End If
-
-        'Hent signaturereader for eieren av Journal og pasient.
-        Dim SignaturDeviceID As Integer = signaturedeviceTable.Tables(0).Rows(0)("SignatureDevice_ID")
-        Dim SignaturDeviceRow As DataRow() = signaturedeviceTable.Tables("SignatureDevice").Select("SignatureDeviceID = " + SignaturDeviceID.ToString() + " ")
-        Dim journalID As Integer = objJr.rs.Fields("ID").Value
-        Dim invoiceID As Integer = objJr.rs.Fields("FaktID").Value
-        Dim patientName As String = _opusGlobal.ActiveCustomer.DisplayedName()
-        ' A Tag of 2 on mnuSignatureCreate selects co-signing.
-        Dim isCoSign As Boolean = (mnuSignatureCreate.Tag = 2)
-        Dim frmPreview As New UI.Main.frmSignaturePreview(SignaturDeviceRow(0), patientName, journalID, invoiceID, isCoSign)
-        frmPreview.ShowDialog()
-
-        'Context menu shows customer selected in frmSignaturePreview if any
-        VelgFraBase(True, False)
-
-    End Sub
 
     Private Sub mnuSignatureHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim journalID As Integer = objJr.rs.Fields("ID").Value
@@ -419,92 +303,8 @@ Partial Public Class Journal
 
 #Region "Buyers reference"
 
-    Private Sub mnuChangeBuyersReference_Click(sender As System.Object, e As System.EventArgs)
-
-        Dim optinController As New Rallavik.BusinessLogic.Controllers.OptinController
-        Dim optinIsEnabledInBusiness = optinController.IsOptinEnabledInBELSAVEL(_opusGlobal.ActiveBusiness.ActorID())
-        ' If opt-in is not enabled for the business, the menu does nothing and shows no message.
-        If Not optinIsEnabledInBusiness Then
-            Return
-        End If
-        Dim invoiceID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)
-        ' Persons check the invoice reached through the connected payment and edit OrderReference.
-        ' All other actor types check the invoice itself and edit EHFReference.
-        If _opusGlobal.ActiveCustomer.ActorType = Opus.Data.Main.ActorType.Person Then
-            If IsConnectedInvoiceRowExported(invoiceID) Then
-                UserMessage.ShowInformation(ProjectResources.frmJournal_ConnectedInvoiceRowIsExported)
-                Return
-            End If
-        ElseIf IsInvoiceRowExported(invoiceID) Then
-
-            UserMessage.ShowInformation(ProjectResources.frmJournal_InvoiceRowIsExported)
-            Return
-        End If
-
-        ' Fetch reference value from database record for this journal row's linked invoice
-        Dim invoiceRow As New ADODB.Recordset
-        invoiceRow.Open("SELECT ID, OrderReference, EHFReference FROM Betaling WHERE ID = " & invoiceID, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
-
-        If _opusGlobal.ActiveCustomer.ActorType = Opus.Data.Main.ActorType.Person Then
-            Dim currentReference = invoiceRow.Fields("OrderReference").Value.ToString()
-            Dim newReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeBuyersReference, ProjectResources.frmJournal_mnuChangeBuyersReference + ":", currentReference, Windows.Forms.HorizontalAlignment.Left)
-            ' An empty answer leaves the reference unchanged, so a reference cannot be cleared
-            ' here. The recordset is closed before returning.
-            If newReference = "" Then
-                invoiceRow.Close()
-                Return
-            End If
-            invoiceRow.Fields("OrderReference").Value = newReference
-
-        Else
-            Dim currentReference = invoiceRow.Fields("EHFReference").Value.ToString()
-            Dim newReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeBuyersReference, ProjectResources.frmJournal_mnuChangeBuyersReference + ":", currentReference, Windows.Forms.HorizontalAlignment.Left)
-            If newReference = "" Then
-                invoiceRow.Close()
-                Return
-            End If
-            invoiceRow.Fields("EHFReference").Value = newReference
-        End If
-
-        invoiceRow.Update()
-        invoiceRow.Close()
-
-    End Sub
 
 #End Region
-    Private Sub mnuChangeEHFReference_Click(sender As System.Object, e As System.EventArgs)
-
-        Dim journalID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)
-        Dim annenBetalingID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("AnBetID").Value)
-        Dim annenBetalingKode As Integer
-        Dim faktID As Integer
-        Dim customerID As Integer
-
-        Dim controller As New BusinessLogic.Controllers.SveaFinansController()
-        Dim eHFReference As String = controller.GetEHFReference(journalID, annenBetalingID, faktID, customerID, annenBetalingKode)
-
-        Dim newEHFReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeEHFReference, ProjectResources.frmJournal_mnuChangeEHFReference + ":", eHFReference, Windows.Forms.HorizontalAlignment.Left)
-        ' Blank or unchanged input writes nothing to the invoice or the journal text.
-        If String.IsNullOrWhiteSpace(newEHFReference) OrElse eHFReference = newEHFReference Then
-            Return
-        End If
-
-        Dim invoiceController As New BusinessLogic.Controllers.InvoiceController()
-        invoiceController.UpdateEHFReference(faktID, newEHFReference)
-
-        Dim customerNumber As Integer = _opusGlobal.GetCustomer(customerID).Data.CustomerNumber
-        Dim formattedHon As String = VB6.Format(objJr.rs.Fields("Hon").Value, "Standard")
-
-        Dim ocrLine As String = If(objNet.Utg1 = UtgK.Ledsaga_uten_utgutter, LoadResString(4399), LoadResString(4366))
-        ' The layout is "<ocr text> <customer number>, <currency> <Hon> <EHF label>: <new
-        ' reference>", and it replaces the journal row's text.
-        Dim journalText As String = String.Format("{0} {1}, {2} {3} {4}: {5}", ocrLine, customerNumber, Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound), formattedHon, ProjectResources.FAKTKVIT_EHFReferance, newEHFReference)
-
-        Dim journalController As New BusinessLogic.Controllers.JournalController()
-        journalController.UpdateJournalText(journalID, journalText)
-
-        _opusGlobal.RefreshActiveCustomer(Me)
-    End Sub
 
     Private Function IsConnectedInvoiceRowExported(faktID As Integer) As Boolean
 
@@ -535,31 +335,8 @@ Partial Public Class Journal
     End Function
 
 #Region "SFM"
-    Private Sub cmdSFM_Click(sender As System.Object, e As System.EventArgs)
-        ' When the personal service data needs updating, the patient is reopened instead, and SFM
-        ' is neither opened nor registered on this click.
-        If PersonalServiceHelper.NeedUpdateFromPersonalService Then
-            _opusGlobal.OpenPatientByID(sender, New Opus.Data.Main.OpusActorEventArgs(_opusGlobal.ActiveCustomer.ActorID(), Opus.Data.Main.ActorType.Person, False, False, -1, -1))
-            Return
-        End If
-        _opusGlobal.OpenSFM(sender, e)
-        Call CObj(New SfmJournalHelper()).RegisterMedicationsChecked()
-    End Sub
 #End Region
     '144107 Special condition added for legemiddel to avoid the billing error
-    Private Function CanEditLockedDocumentRow(kode As Integer) As Boolean
-        ' In release builds locked document rows are never editable.
-        If BusinessLogic.Const.General.IsRelease Then
-            Return False
-        End If
-
-        Dim codes As Integer() = {22100, 22150, 29392, 29399, 32100, 32101, _
-                                  32102, 32103, 32104, 22800, 22801, 22802, _
-                                  22803, 22805, 22806, 22850}
-        ' The code must be in the list, and the user must also have Modify access to documents.
-        Return Array.IndexOf(codes, kode) >= 0 AndAlso
-               OpusGlobal.Instance().Permission.HasAccess(Main.Entity.Dokument, Main.Permission.Modify)
-    End Function
 
 
 End Class

@@ -24,46 +24,6 @@ Partial Public Class Journal
 
 
     ''' <summary>
-    ''' Finds the journal row whose ID is in the clicked menu item's Tag and creates a dental care
-    ''' contract record for the current patient from that row's AID.
-    ''' </summary>
-    Private Sub CreateSeDentalCareContractSTBRecord(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-
-        Try
-
-            Dim mnu As MenuItem = sender
-
-            ' ADO Find searches forward from the current row, so the cursor is moved to the first
-            ' row before searching. On an empty recordset both MoveFirst and Find are skipped.
-            If Not (objJr.rs.EOF And objJr.rs.BOF) Then
-                objJr.rs.MoveFirst()
-                objJr.rs.Find("ID=" & CInt(mnu.Tag))
-            End If
-
-            ' EOF here covers two cases: an empty recordset, and a Find that matched no row with
-            ' the ID from the menu item's Tag. The error is shown in either case.
-            If objJr.rs.EOF Then
-                Call OPUS.UI.General.UserMessage.ShowError(Me, LoadResString(4090))
-                Exit Sub
-            End If
-
-            ' GLBPID supplies the patient. Both the entitlement type and the state-aid value come
-            ' from the same AID field of the found row.
-            Dim NewPid As Integer = GLBPID
-            Dim NewentitlementType As Integer = Svensk.GetSeDentalCareContractID(CInt(objJr.rs.Fields("AID").Value))
-            Dim NewPersonEntitledToCareStateAid As Integer = CInt(objJr.rs.Fields("AID").Value)
-
-            Call CreateSeDentalCareContractSTBRecord(NewPid, NewentitlementType, NewPersonEntitledToCareStateAid)
-
-        Catch ex As Exception
-
-            Call ErrMod.VisErr(Me, ex, "Journal.CreateDentalCareContractSTBRecord")
-
-        End Try
-
-    End Sub
-    ''' <summary>
     ''' Each of these handlers only stores a code in GLBLong. The values 2 to 9, 150 and 151 must
     ''' stay distinct so that code reading GLBLong can tell the actions apart.
     ''' </summary>
@@ -313,54 +273,11 @@ Partial Public Class Journal
 #End Region
 
 
-    '''*****************************************************************
-    '''* Procedure: mnuZoom_Click
-    '''*****************************************************************
-    Private Sub mnuZoom_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuZoom.Click
-        ' If both imaging flags are set, the Shick path is taken and the zoom items are ignored.
-        If bShickImaging Then
-            CDR.ZoomPicture(currentImage)
-        ElseIf bDimaxisImaging Then
-            ' Every drop-down item must be a ToolStripMenuItem; anything else, such as a
-            ' separator, makes the loop's cast fail.
-            For Each item As ToolStripMenuItem In mnuZoom.DropDownItems
-                If item.Checked Then
-                    ' The zoom factor comes from the item name, so each item must be named
-                    ' "mnuZoom" followed by a whole percentage. "mnuZoom150" gives 150 / 100 = 1.5
-                    ' and "mnuZoom5" gives 0.05. If no item is checked, the viewer is not called.
-                    Dim zoom As Double = Double.Parse(item.Name.Replace("mnuZoom", "")) / 100
-                    btnViewer_Click(sender, e, True, zoom, True)
-                End If
-            Next
-        End If
-    End Sub
 
 
-    Private Sub mnuNav0807_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNav0807.Click
-        Call Norsk.StartNAV0807(0, 2019)
-    End Sub
 
-    Private Sub tvImgByType_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvImgByType.NodeMouseDoubleClick
-        ' Double-clicking a node opens the viewer only when currentTab is above 0, and always at
-        ' zoom 1.
-        If currentTab > 0 Then btnViewer_Click(sender, e, True, 1, False)
-    End Sub
 
-    Private Sub mnuHide_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuHide.Click
-        Try
-            btnClear_Click(sender, e)
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
-    End Sub
 
-    Private Sub mnuShow_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuShow.Click
-        Try
-            btnViewer_Click(sender, e, True, 1, False)
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
-    End Sub
 
     Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZoom25.Click
         CheckZoom(sender)
@@ -444,88 +361,6 @@ Partial Public Class Journal
         CheckZoom(sender)
     End Sub
 
-    ''' <summary>
-    ''' Sets which journal actions are enabled for the selected row, from its Kode and Status and
-    ''' the user's rights.
-    ''' </summary>
-    Private Sub mJrGrid_Popup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mJrGrid.Popup
-
-        Dim accessType As Integer
-        Dim specialistStatus As String
-
-        ' Menu states are only updated when the row has a nonzero Kode; otherwise every item keeps
-        ' the Enabled value it had after the previous popup.
-        If (DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value) <> 0) Then
-            accessType = objJr.rs.Fields("Kode").Value
-            specialistStatus = objJr.rs.Fields("Status").Value
-            ' All three flags start True, so an entry that matches none of the branches below gets
-            ' delete, change and restore enabled without any permission check.
-            Dim bDeleteEntry As Boolean = True, bChangeEntry As Boolean = True, bRestoreEntry As Boolean = True
-            ' The range is inclusive, so Kode 10000 and 12999 both count. Kode 12700 also lies
-            ' inside it, so a row with status "D" takes this branch and only status "PSD" reaches
-            ' the next one.
-            If specialistStatus = "D" AndAlso accessType >= 10000 _
-                    AndAlso accessType <= 12999 Then
-                bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_06_01_EkspTransReada, Permission.Delete)
-                bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_06_01_EkspTransReada, Permission.Change)
-                bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-            ElseIf specialistStatus = "PSD" AndAlso accessType _
-                = 12700 Then
-                bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_01_Psd_trans, Permission.Delete)
-                bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_01_Psd_trans, Permission.Change)
-                bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-            ElseIf accessType >= 24000 AndAlso accessType <= 29999 Then
-                If specialistStatus = "P" Then
-                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_08_01_Pribeh_trans, Permission.Delete)
-                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_08_01_Pribeh_trans, Permission.Change)
-                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-                ElseIf specialistStatus = "PSP" AndAlso accessType _
-                    = 29500 Then
-                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_03_PsSpecBeh_trans, Permission.Delete)
-                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_03_PsSpecBeh_trans, Permission.Change)
-                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-                ElseIf specialistStatus = "U" Then
-                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_07_01_Ureda_trans, Permission.Delete)
-                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_07_01_Ureda_trans, Permission.Change)
-                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-                ElseIf specialistStatus = "PSU" AndAlso accessType _
-                    = 29500 Then
-                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_04_PsSpecUred_trans, Permission.Delete)
-                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_04_PsSpecUred_trans, Permission.Change)
-                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-                End If
-            End If
-
-            mSlett.Enabled = bDeleteEntry
-
-            ' For Kode 32000 and 32001 the change items are not touched, so they keep their state
-            ' from the last popup rather than following bChangeEntry.
-            If Not accessType = 32000 And Not accessType = 32001 Then
-                mAEndreTekst.Enabled = bChangeEntry
-                mAEndreFlater.Enabled = bChangeEntry
-                mAEndreBehTid.Enabled = bChangeEntry
-                mEndreBeh.Enabled = bChangeEntry
-
-                mAEndreBel.Enabled = bChangeEntry
-                mAEndre.Enabled = bChangeEntry
-            End If
-
-            ' With OpusLang 0, a patient whose ContactType is -32000 can never restore an entry
-            ' with Kode 2400, whatever the permissions say.
-            If OpusLang = 0 Then
-                If objPas.ContactType = -32000 AndAlso accessType = 2400 Then
-                    bRestoreEntry = False
-                End If
-            End If
-            ' Restoring needs both the restore right and the change right; either one alone leaves
-            ' the item disabled.
-            If bRestoreEntry And bChangeEntry Then
-                mnuAterforJournal.Enabled = True
-            Else
-                mnuAterforJournal.Enabled = False
-            End If
-        End If
-    End Sub
 
     Private Sub mnuHelfoXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelfoXML.Click
         GLBLong = 150
@@ -535,17 +370,5 @@ Partial Public Class Journal
         GLBLong = 151
     End Sub
 
-    ''' <summary>
-    ''' Only F2 is handled; other keys are ignored.
-    ''' </summary>
-    Private Sub Journal_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
-        Try
-            Select Case e.KeyCode
-                Case Keys.F2
-                    mSurgeryEpicrisis_Click(sender, e)
-            End Select
-        Catch ex As Exception
-        End Try
-    End Sub
 
 End Class

@@ -9,7 +9,9 @@ namespace CDRDATALib
         SEARCH_PATIENT_LEVEL = 0,
         SEARCH_STUDY_LEVEL = 1,
         SEARCH_SERIES_LEVEL = 2,
-        SEARCH_IMAGE_LEVEL = 3
+        SEARCH_IMAGE_LEVEL = 3,
+        // The name 007's ctlCdrPreview calls for the image level.
+        IMAGE_LEVEL = 3
     }
 
     public interface ICDRPatient
@@ -47,6 +49,42 @@ namespace CDRDATALib
         string ImageType { get; }
         string ImageFileName { get; }
         bool LoadImageData();
+        // Called by 007's ctlCdrPreview: the image as an OLE picture, its acquisition date and sensor.
+        object Picture { get; }
+        DateTime AcqDate { get; }
+        string SensorType { get; }
+    }
+
+    /// <summary>One slot of a view set (007's ctlCdrPreview): where its image stands on the 1024x768 layout.</summary>
+    public interface CDRViewSetItem
+    {
+        string ImageUID { get; }
+        string SeriesUID { get; }
+        int ViewRectLeft { get; }
+        int ViewRectTop { get; }
+        int ViewRectWidth { get; }
+        int ViewRectHeight { get; }
+        int CaptionHeight { get; }
+    }
+
+    /// <summary>A study's view set: its slots; Load finds none here (the image database holds no studies).</summary>
+    public interface ICDRViewSet : System.Collections.IEnumerable
+    {
+        bool Load(string viewSetUID);
+    }
+
+    public class CDRViewSet : ICDRViewSet
+    {
+        private readonly System.Collections.Generic.List<CDRViewSetItem> _items = new System.Collections.Generic.List<CDRViewSetItem>();
+        public bool Load(string viewSetUID) { _items.Clear(); return false; }
+        public System.Collections.IEnumerator GetEnumerator() => _items.GetEnumerator();
+    }
+
+    /// <summary>The data factory as 007's ctlCdrPreview creates it (ProgId CDRDATALib.CDRDataFactory.1).</summary>
+    public interface CDRDataFactory
+    {
+        ICDRViewSet CreateUnassignedViewSet();
+        ICDRDataQuery CreateDataQuery();
     }
 
     public interface ICDRDataQuery
@@ -57,6 +95,10 @@ namespace CDRDATALib
         string Series_UID { get; set; }
         int DoQuery(SEARCH_LEVEL level);
         object GetData(int index);
+        // Called by 007's ctlCdrPreview.
+        string Image_UID { get; set; }
+        void Clear();
+        int DoRetrieval(SEARCH_LEVEL level);
     }
 
     public class CDRDataQuery : ICDRDataQuery
@@ -66,13 +108,21 @@ namespace CDRDATALib
         public string Study_UID { get; set; }
         public string Series_UID { get; set; }
 
+        public string Image_UID { get; set; }
+
         public int DoQuery(SEARCH_LEVEL level) => 0;
+
+        public void Clear() { Patient_IDNumber = Patient_UID = Study_UID = Series_UID = Image_UID = null; }
+
+        public int DoRetrieval(SEARCH_LEVEL level) => 0;
 
         public object GetData(int index) => throw new IndexOutOfRangeException("The query holds no record " + index + ".");
     }
 
-    public class CDRDataFactoryClass
+    [System.Runtime.InteropServices.ProgId("CDRDATALib.CDRDataFactory.1")]
+    public class CDRDataFactoryClass : CDRDataFactory
     {
         public ICDRDataQuery CreateDataQuery() => new CDRDataQuery();
+        public ICDRViewSet CreateUnassignedViewSet() => new CDRViewSet();
     }
 }

@@ -12,58 +12,22 @@ Imports RALLAVIK.UI
 Imports RALLAVIK.UI.Components
 Imports RALLAVIK.UI.General
 Imports RALLAVIK.BusinessLogic
-Imports RALLAVIK.BusinessLogic.Structs
+Imports OPUS.BusinessLogic.Structs
 Imports RALLAVIK.BusinessLogic.Entities
-Imports RALLAVIK.Global
+Imports OPUS.Global
 Imports Microsoft.VisualBasic.Compatibility
 Imports Microsoft.VisualBasic.Compatibility.VB6
 
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 
 Partial Public Class Journal
-    Inherits RALLAVIK.UI.General.frmBase
+    Inherits OPUS.UI.General.frmBase
 
-    Private WithEvents mtFilterButton As System.Windows.Forms.ToolStripButton
-    Private WithEvents ByEconomiFilterButton As System.Windows.Forms.ToolStripButton
-    Private WithEvents ByEmployeeFilterButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents JournalStatus1 As RALLAVIK.UI.Components.RecordGraphicsPanel
-    Friend WithEvents lFSum As System.Windows.Forms.Label
-    Private WithEvents mnuJournalHidden As System.Windows.Forms.ContextMenu
-    Friend WithEvents Status1 As AxStatusCtrl.AxStatus
-    Friend WithEvents cboBehForm As RALLAVIK.UI.General.RallavikComboBox
-    Public WithEvents txtSykdomslistepunkt As RALLAVIK.UI.General.RallavikTextBox
-    Public WithEvents lblSykdomslistepunkt As RALLAVIK.UI.General.RallavikLabel
-
-    Dim gruppeVisning As String
+    ' The fields of this piece (filter buttons, JournalStatus1, lFSum, mnuJournalHidden, Status1, cboBehForm,
+    ' txtSykdomslistepunkt, lblSykdomslistepunkt, gruppeVisning) are declared in the Journal pieces under OPUS names.
 
 #Region " Events "
-    Private Sub Journal_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
-
-            IsActiveCustomerLocked()
-
-            'Sjekker tilgang her hver gang Journal gjenåpnees
-            Dim globalInst As RallavikGlobal = RallavikGlobal.Instance()
-
-            If (PermissionProvider.HasAccess(
-                   RallavikGlobal.Instance.Permission, Main.Entity.JOURNAL, Main.Permission.VIEW)) Then
-
-                If (globalInst.HasAccessToActiveCustomer() = False) Then
-                    If (HasUserAccessToPatient(sender, e) = False) Then
-                        If (globalInst.ActiveCustomer.RespEmployee_ID <> globalInst.ActiveEmployee.ActorID) Then
-                            UserMessage.ShowError(UpgradeSupport.LoadResString("strJournalPermissionToSelectPatient"))
-                        Else
-                            UserMessage.ShowError(UpgradeSupport.LoadResString("strJournalPermissionToOpenDenied"))
-                        End If
-                        Me.Close()
-                        Exit Sub
-                    End If
-                End If
-            Else
-                UserMessage.ShowError(UpgradeSupport.LoadResString("strJournalPermissionToOpenDenied"))
-                Me.Close()
-            End If
-    End Sub
 
 
     Private Sub mnuHelfoKrediter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -124,19 +88,6 @@ Partial Public Class Journal
 
     End Sub
 
-    Private Sub ResetAllFiltersButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        'Ikke reset filter på lønnsart ved resett av alle andre filtre.
-        Status1.MtBackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
-        Status1.MtTag = ""
-        mtFilterButton.CheckState = CheckState.Unchecked
-
-        ResetFilters()
-
-        gruppeVisning = ""
-        JusterHori()
-
-        VelgFraBase(True, False)
-    End Sub
 
     Private Sub ByEmployeeFilterButton_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If ByEmployeeFilterButton.Checked Then
@@ -148,14 +99,14 @@ Partial Public Class Journal
         End If
 
     End Sub
-    Dim OldBehForm As Integer
+    ' OldBehForm is declared in Journal.vb.
     Private Sub cboBehForm_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If cboBehForm.SelectedIndex <> -1 Then
             OldBehForm = VB6.GetItemData(cboBehForm, cboBehForm.SelectedIndex)
         End If
     End Sub
 
-    Dim UpdateBehForm As Boolean
+    ' UpdateBehForm is declared in Journal.vb.
 
     Private Sub cboBehForm_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If UpdateBehForm = False Then
@@ -279,90 +230,8 @@ Partial Public Class Journal
         End Try
     End Sub
 
-    Private Sub mLockLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            Dim LineID As Integer
-            LineID = mnuJournalHidden.Tag
-            LockUnlockLine(LockType.Lock, LineID)
-        Catch ex As Exception
-            UserMessage.ShowError(ex.ToString)
 
-        End Try
-    End Sub
 
-    Private Sub mUnLockLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            Dim LineID As Integer
-            LineID = mnuJournalHidden.Tag
-            LockUnlockLine(LockType.Unlock, LineID)
-        Catch ex As Exception
-            UserMessage.ShowError(ex.ToString)
-
-        End Try
-    End Sub
-
-    Private Sub LockUnlockLine(ByVal Lock As LockType, ByVal journalID As Long)
-        '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        'alle linjer kan låses, men kun de som har TvrID=0
-        '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        Select Case Lock
-            Case LockType.Lock, LockType.Delete, LockType.PermDelete
-                If ((BNum(objJr.rs.Fields("TVRID").Value) = 0) And (objJr.rs.Fields("Fakturert").Value = False)) Then
-                    UserMessage.ShowInformation(ProjectResources.Journal_CannotBeLocked)
-                    Exit Sub
-                ElseIf ((BNum(objJr.rs.Fields("TVRID").Value) > 0) And (objJr.rs.Fields("Fakturert").Value = False)) Then
-                    UserMessage.ShowInformation(ProjectResources.Journal_CannotLockLine_IsPartOfUnpaidInvoice)
-                    Exit Sub
-                ElseIf ((BNum(objJr.rs.Fields("TVRID").Value) > 0) And (objJr.rs.Fields("Fakturert").Value = True)) Then
-                    '''''''''''''''''''''''''''''''''''''''''''''
-                    ' Sjekk om avkortingslinje tilhører en usendt trygdeoppgjørsavregning
-                    ' I såfall gis en advarsel av typen: "Linjen kan ikke låses. Den er en del av en fakturert men usendt stønadskvittering"
-                    ' Denne sjekk er ikke tilstrekkelig for 100% dekning av saken da det i prinsippet kan være flere stønadskvitteringer som er usendt.
-                    ''''''''''''''''''''''''''''''''''''''''''''''
-                    Dim objRs As New Recordset
-                    objRs.Open("Select * From Journal Where TVRID=" & BNum(objJr.rs.Fields("TVRID").Value) _
-                             & " AND (Kode=32000 or Kode=32001) AND PID=" & FinnTVRPID(-32000), AdoCon, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-                    If objRs.EOF = False Then
-                        If BNum(objRs.Fields("FaktID").Value) = 0 Then
-                            UserMessage.ShowInformation(ProjectResources.Journal_CannotLockLine_IsPartOfUnsentInsuranceClaim)
-                            Exit Sub
-                        End If
-                    End If
-                End If
-        End Select
-
-        '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        'alle linjer kan låses, men kun de som har TvrID=0
-        '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        Select Case Lock
-            Case LockType.Lock
-                If UserMessage.ShowQuestion(ProjectResources.LockJournalRowConfirmation) = DialogResult.Yes Then
-                    Dim frm As New frm_LockLine(GLBPID, objJr.rs.Fields("ID").Value, frm_LockLine.LockType.Lock)
-                    frm.ShowDialog()
-                    VelgFraBase(True, False)
-                End If
-            Case LockType.Delete
-                If UserMessage.ShowQuestion(ProjectResources.DeleteJournalRowConfirmation) = DialogResult.Yes Then
-                    Dim frm As New frm_LockLine(GLBPID, objJr.rs.Fields("ID").Value, frm_LockLine.LockType.Delete)
-                    frm.ShowDialog()
-                    VelgFraBase(True, False)
-                End If
-
-            Case LockType.PermDelete
-                If UserMessage.ShowQuestion(ProjectResources.DeleteJournalRowPermanentlyConfirmation) = DialogResult.Yes Then
-                    Dim frm As New frm_LockLine(GLBPID, objJr.rs.Fields("ID").Value, frm_LockLine.LockType.PermDelete)
-                    frm.ShowDialog()
-                    VelgFraBase(True, False)
-                End If
-
-            Case LockType.Unlock
-                If UserMessage.ShowQuestion(ProjectResources.UnlockJournalRowConfirmation) = DialogResult.Yes Then
-                    Dim frm As New frm_LockLine(GLBPID, objJr.rs.Fields("ID").Value, frm_LockLine.LockType.Unlock)
-                    frm.ShowDialog()
-                    VelgFraBase(True, False)
-                End If
-        End Select
-    End Sub
 
     Private Function CheckIfCanBeLocked(ByVal Kode As Integer) As Boolean
 
@@ -403,23 +272,7 @@ Partial Public Class Journal
 
     End Function
 
-    Private Sub mLineDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            If InputBox(GetTextForDeleteJournalRowClick(False)) = (Val(objJr.rs.Fields("ID").Value) * 3 * DateValue(Today).ToOADate) Then
-                LockUnlockLine(LockType.Delete, objJr.rs.Fields("ID").Value)
-            End If
-        Catch ex As Exception
-        End Try
-    End Sub
 
-    Private Sub mLineDeletePerm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            If InputBox(GetTextForDeleteJournalRowClick(True)) = (Val(objJr.rs.Fields("ID").Value) * 3 * DateValue(Today).ToOADate) Then
-                LockUnlockLine(LockType.PermDelete, objJr.rs.Fields("ID").Value)
-            End If
-        Catch ex As Exception
-        End Try
-    End Sub
 
 
     Private Sub mnuHelfoApprec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -427,44 +280,8 @@ Partial Public Class Journal
     End Sub
 
 #Region "macro"
-    Private _macroCodes As Integer()
-    Private diagnoseCheckedForMacro As Boolean
+    ' _macroCodes and diagnoseCheckedForMacro are declared in Journal.vb.
 
-    Private Sub macroMenu_Click(ByVal treatmentData As List(Of MacroTreatmentData))
-
-        diagnoseCheckedForMacro = False
-        Dim tempMarkedSurfaces As SurfaceCollection2 = New SurfaceCollection2
-        For i = 0 To JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Count - 1
-            Dim surf As ToothSurface = JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection(i)
-            tempMarkedSurfaces.Add(DirectCast(surf.Clone, ToothSurface))
-        Next
-
-        Dim cnt As Object = 1
-        For Each treatment In treatmentData
-            If Tannivå(CShort(treatment.TreatmentCodeID)) > 1 Then
-                JournalStatus1_TreatmentSelected(Me, _macroCodes, treatment.Treatment_GUID, cnt, 1)
-                If cnt = 0 Then
-                    UserMessage.ShowWarning(LoadResString(320))
-                    Exit Sub
-                End If
-            End If
-        Next treatment
-
-        For Each treatment In treatmentData
-            _macroCodes(0) = treatment.TreatmentCodeID
-            MarkRootOrSurface(treatment.TreatmentCodeID)
-            JournalStatus1_TreatmentSelected(Me, _macroCodes, treatment.Treatment_GUID, CByte(0), treatment.TreatmentNumber)
-            JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Clear() 'Note: This removes all surfaces
-            For i2 = 0 To tempMarkedSurfaces.Count - 1
-                Dim surf As ToothSurface = tempMarkedSurfaces(i2)
-                JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Add(DirectCast(surf.Clone, ToothSurface))
-            Next
-        Next treatment
-
-        ResettFlater(False)
-        GLBLong = 0
-        RallavikGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
-    End Sub
 #End Region
 End Class
 

@@ -1,7 +1,7 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Class frm_Tekniker
-	Inherits RALLAVIK.UI.General.frmBase
+	Inherits OPUS.UI.General.frmBase
 #Region "Windows Form Designer generated code "
 	Private Sub InitializeComponentPart7()
         Me.Controls.Add(Label6)

@@ -1,0 +1,1127 @@
+Option Strict Off
+Option Explicit On
+' Left out: Journal members moved unchanged out of their pieces; they wait for the forms/reports each names (left out or standing nowhere; issues 14, 15).
+Imports ADODB
+Imports ActiveReports
+Imports ActiveReports.Chart
+Imports ActiveReports.Chart.Interfaces
+Imports ActiveReports.Export.Pdf
+Imports C1.Win.C1TrueDBGrid
+Imports Ekstern_henvisning_tech
+Imports GlobalOpus = OPUS.[Global]
+Imports Infragistics.Win
+Imports Infragistics.Win.UltraWinGrid
+Imports Infragistics.Win.UltraWinToolbars
+Imports Microsoft.VisualBasic.Compatibility
+Imports Microsoft.VisualBasic.Compatibility.VB6
+Imports Microsoft.VisualBasic.ControlChars
+Imports OPUS.AutoReader
+Imports OPUS.BusinessLogic
+Imports OPUS.BusinessLogic.Controllers
+Imports OPUS.BusinessLogic.Converters
+Imports OPUS.BusinessLogic.Coordinators
+Imports OPUS.BusinessLogic.DA
+Imports OPUS.BusinessLogic.Delegates
+Imports OPUS.BusinessLogic.Entities
+Imports OPUS.BusinessLogic.Entities.Eprescription
+Imports OPUS.BusinessLogic.Enums
+Imports OPUS.BusinessLogic.EventArg
+Imports OPUS.BusinessLogic.EventArg.OpenView
+Imports OPUS.BusinessLogic.ExceptionHandling
+Imports OPUS.BusinessLogic.Facade
+Imports OPUS.BusinessLogic.Orders.Implementations.ExternalReferralApplication
+Imports OPUS.BusinessLogic.Orders.Implementations.SickLeaveApplication
+Imports OPUS.BusinessLogic.Orders.Implementations.SickLeaveExtensionApplication
+Imports OPUS.BusinessLogic.Pasient
+Imports OPUS.BusinessLogic.Patients
+Imports OPUS.BusinessLogic.ServiceAlfaErecept
+Imports OPUS.BusinessLogic.Structs
+Imports OPUS.Data
+Imports OPUS.Data.Main
+Imports OPUS.Data.Main.DocumentType
+Imports OPUS.Data.Specialty
+Imports OPUS.DataAccess.Main.ExternalService.ExternalServiceImplemenatation
+Imports OPUS.GalbemexLink
+Imports OPUS.General
+Imports OPUS.General.Functions
+Imports OPUS.Global
+Imports OPUS.Helfo
+Imports OPUS.Journal
+Imports OPUS.Kassa
+Imports OPUS.Language.Resources.Journal
+Imports OPUS.Main
+Imports OPUS.Main.Helper
+Imports OPUS.Original
+Imports OPUS.Rome.Service
+Imports OPUS.UI
+Imports OPUS.UI.Components
+Imports OPUS.UI.General
+Imports OPUS.UI.General.CboItemOpus
+Imports OPUS.UI.General.DataPropertyExtensions
+Imports OPUS.UI.General.UserMessage
+Imports OPUS.UI.Main
+Imports OPUS.UI.Main.Helper
+Imports OPUS.UI.Main.Tanden
+Imports OPUS.Util
+Imports OPUS.[Global]
+Imports Opus.Global
+Imports RALLAVIK.BusinessLogic
+Imports RALLAVIK.BusinessLogic.Entities
+Imports RALLAVIK.BusinessLogic.Structs
+Imports RALLAVIK.Structs
+Imports RALLAVIK.UI
+Imports RALLAVIK.UI.Components
+Imports RALLAVIK.UI.General
+Imports Rallavik.AutoReader
+Imports Rallavik.BusinessLogic
+Imports Rallavik.BusinessLogic.BLPatComm
+Imports Rallavik.BusinessLogic.BRecall
+Imports Rallavik.BusinessLogic.Enums
+Imports Rallavik.ERecept
+Imports Raporter_tech
+Imports RecordGraphics
+Imports System.ComponentModel
+Imports System.ComponentModel.Design
+Imports System.Data.OleDb
+Imports System.Data.SqlClient
+Imports System.Data.SqlTypes
+Imports System.Drawing
+Imports System.Drawing.Printing
+Imports System.Globalization
+Imports System.IO
+Imports System.Math
+Imports System.Net.Mail
+Imports System.Runtime.InteropServices
+Imports System.Text
+Imports System.Threading.Thread
+Imports System.Windows
+Imports System.Windows.Forms
+Imports System.Windows.Forms.DataVisualization.Charting
+Imports VB = Microsoft.VisualBasic
+Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
+Imports log4net
+Imports vb = Microsoft.VisualBasic
+
+Partial Public Class Journal
+
+    ' From Journal.12.vb; waits for: Type 'Kostnadsoverslag' is not defined.
+    Private Sub ShowKostnadsoverslag()
+        Dim iIndex As Integer
+        Dim idStr As String = ""
+        Dim i, idValue As Integer
+        Dim bFound As Boolean
+        Try
+            'Sjekkes om det kommer en treff til at valgte er en masterlinje?
+            For Each row As DataGridViewRow In DV.Rows
+                If row.Tag = True Then
+                    bFound = True
+                    Exit For
+                End If
+            Next
+            If Not bFound Then
+                'Hvis ikke, hent data fra valgte rad
+                SelectGridRows()
+            End If
+            For iIndex = 0 To Me.DV.Rows.Count - 1
+                'Henter informasjon om valgt rad
+                If Me.DV.Rows(iIndex).Tag = True Then
+                    bFound = True
+                    'Henter inne record_id
+                    idValue = CInt(Val(Me.DV.Rows(iIndex).Cells(JOURNAL1.SSCol.ID).Value))
+                    If i = 0 Then
+                        idStr = "(" & idValue
+                    Else
+                        idStr = idStr & "," & idValue
+                    End If
+                    i = i + 1
+                End If
+            Next iIndex
+            idStr = idStr & ")"
+            'Start visning av kostnadsoverslag
+            OPUS.BusinessLogic.PerformanceLogger.Instance.LogPerformance("Prepare form", "Start", "ShowKostnadsoverslag")
+            Dim objCostEstimate As New Kostnadsoverslag
+            objCostEstimate.strID = idStr
+            ' The feature is ended before ShowDialog, so the logged time covers preparing the form
+            ' but not the time the dialog is open.
+            OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureEnded("ShowKostnadsoverslag")
+            objCostEstimate.ShowDialog()
+
+        Catch ex As Exception
+            HandleError(ex)
+        End Try
+    End Sub
+
+    ' From Journal.18.vb; waits for: Type 'frmMottKjeveorto' is not defined.
+    ''' <summary>
+    ''' Asks for the orthodontic contract, adds a child journal line with code 29371, and stores the
+    ''' new child's ID in the parent row's SubID.
+    ''' </summary>
+    Private Function InsertRecOrthoTreatContInRet()
+
+
+        Dim idJournadIND As Integer
+
+        Dim mfrm = New frmMottKjeveorto
+        Dim res As System.Windows.Forms.DialogResult = mfrm.ShowDialog()
+        ' The flag is copied from the dialog even when it is cancelled.
+        addFilesToKjeveortopediskAvtale = mfrm.addFilesToKjeveortopediskAvtale
+        Me.Refresh()
+        If res = System.Windows.Forms.DialogResult.OK Then
+
+            ' The parent ID has to be read now. The link step reads objJr.rs.Fields("ID") as the
+            ' child ID, so it relies on InitNyJrLn leaving the recordset on the new row.
+            idJournadIND = CType(objJr.rs.Fields("ID").Value, Integer) ' Remember the parent
+
+            InitNyJrLn(29371, 0, False, 0, Nothing, _
+                       0, 1, Nothing) ' Status 1 ble SKAL VÆRE!
+
+
+            ' Then link the child to it's parent ID, The idJournadIND
+            DatabaseFactory.ExecuteDataSet("UPDATE Journal SET SubID = @SubID WHERE ID = @ID", Nothing, _
+                                           New List(Of SqlParameter) From { _
+                                               New SqlParameter("@SubID", objJr.rs.Fields("ID").Value), _
+                                               New SqlParameter("@ID", idJournadIND)}, _
+                                           Nothing, 30, CommandType.Text)  ' Link the child to it's parent
+
+        End If
+
+        ' What did we want again? - Just to refresh the Bridge-screen (based on Txtkode1) here..
+        GlobalOpus.OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
+    End Function
+
+    ' From Journal.19.vb; waits for: Type 'frm_rptJournal' is not defined.
+    Private Sub mnuJournalPrintAnonymous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim rptJournal As New frm_rptJournal
+        ' Both anonymising settings are set before the dialog opens.
+        rptJournal.chkAnonymize_Journal.CheckState = CheckState.Checked
+        rptJournal.IsAnonymousInSupportView = True
+        rptJournal.ShowDialog()
+        ' Runs only after the modal report dialog has closed.
+        DeselectGridRows()
+    End Sub
+
+    ' From Journal.4.vb; waits for: Type 'frm_TraumeD' is not defined.
+    ''' <summary>
+    ''' Only Kode 12101 (frm_TraumeD) and 24401 (frm_TraumeU) open a dialog; any other code opens
+    ''' nothing.
+    ''' </summary>
+    Private Sub Start_Traume(ByRef Kode As Short)
+        On Error Resume Next
+
+        Dim rstTraume As New ADODB.Recordset
+        Dim strSQL As String = ""
+        Dim strTraumeTekst As String = ""
+        Dim iRC As Short
+
+        ' Rows are sorted by Dato ascending, so MoveLast lands on the newest entry, whose RefTBID
+        ' is passed on.
+        strSQL = "Select * From Journal Where Kode=" & CStr(Kode) & " And PID=" & GLBPID & " Order By Dato;"
+        rstTraume.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+        If Not rstTraume.EOF Then
+            If Kode = 12101 Then
+                strTraumeTekst = LoadResString(3996)
+            ElseIf Kode = 24401 Then
+                strTraumeTekst = LoadResString(3997)
+            End If
+
+            rstTraume.MoveLast()
+
+            If rstTraume.RecordCount = 1 Then
+                If UserMessage.ShowWarningQuestion(Me, LoadResString(3998) & " " & strTraumeTekst & " " & LoadResString(3999) & vbCrLf & vbCrLf & LoadResString(4000)) = DialogResult.Yes Then
+                    ' Requery and MoveLast re-read the rows before RefTBID is taken.
+                    rstTraume.Requery()
+                    rstTraume.MoveLast()
+                    If Kode = 12101 Then
+                        Dim frmTraume As New frm_TraumeD
+
+                        frmTraume.ID = CInt(rstTraume("RefTBID").Value)
+                        frmTraume.ShowDialog()
+                    ElseIf Kode = 24401 Then
+                        Dim frmTraume As New frm_TraumeU
+
+                        frmTraume.ID = CInt(rstTraume("RefTBID").Value)
+                        frmTraume.Juster = True
+                        frmTraume.ShowDialog()
+                    End If
+
+                Else
+                    If Kode = 12101 Then
+                        Dim frmTraume As New frm_TraumeD
+
+                        ' ID 0 is passed instead of an existing RefTBID.
+                        frmTraume.ID = 0
+                        frmTraume.ShowDialog()
+                    ElseIf Kode = 24401 Then
+                        Dim frmTraume As New frm_TraumeU
+
+                        frmTraume.ID = 0
+                        frmTraume.Juster = True
+                        frmTraume.ShowDialog()
+                    End If
+                End If
+            ElseIf rstTraume.RecordCount > 1 Then
+                iRC = CShort(UserMessage.ShowWarningQuestion(Me, LoadResString(4001) & " " & strTraumeTekst & " " & LoadResString(4002) & vbCrLf & LoadResString(4003) & vbCrLf & vbCrLf & LoadResString(4004) & vbCrLf & LoadResString(4005)))
+                ' 6 and 7 are the numeric values of DialogResult.Yes and DialogResult.No. Any
+                ' other answer opens no dialog.
+                If iRC = 6 Then
+                    If Kode = 12101 Then
+                        Dim frmTraume As New frm_TraumeD
+
+                        frmTraume.ID = CInt(rstTraume("RefTBID").Value)
+                        frmTraume.ShowDialog()
+                    ElseIf Kode = 24401 Then
+                        Dim frmTraume As New frm_TraumeU
+
+                        frmTraume.ID = CInt(rstTraume("RefTBID").Value)
+                        frmTraume.Juster = True
+                        frmTraume.ShowDialog()
+                    End If
+                ElseIf iRC = 7 Then
+                    If Kode = 12101 Then
+                        Dim frmTraume As New frm_TraumeD
+
+                        frmTraume.ID = 0
+                        frmTraume.ShowDialog()
+                    ElseIf Kode = 24401 Then
+                        Dim frmTraume As New frm_TraumeU
+
+                        frmTraume.ID = 0
+                        frmTraume.Juster = True
+                        frmTraume.ShowDialog()
+                    End If
+                End If
+            End If
+        Else
+            If Kode = 12101 Then
+                Dim frmTraume As New frm_TraumeD
+
+                frmTraume.ID = 0
+                frmTraume.ShowDialog()
+            ElseIf Kode = 24401 Then
+                Dim frmTraume As New frm_TraumeU
+
+                frmTraume.ID = 0
+                frmTraume.ShowDialog()
+            End If
+        End If
+    End Sub
+
+    ' From Journal.6.vb; waits for: Type 'frmOpJour' is not defined.
+    ''' <summary>
+    ''' Handles every button in the cmdStart control array; the array index picks the action.
+    ''' After most actions the buttons are refreshed when a patient is loaded, and
+    ''' bPrintFromOutside is cleared on both the normal and the error path, so it applies to one
+    ''' click only.
+    ''' </summary>
+    Private Sub cmdStart_Action(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+
+        ' These flags are locals, so they start False on every click. The Soknad, Oppgjor and
+        ' Regning flags are set from count results; the Tillegg, DelOppgjor and Delregning
+        ' flags are only passed as the first argument to the count calls.
+        Dim bTkSoknad As Boolean
+        Dim bTkSoknadTillegg As Boolean
+        Dim bTkOppgjor As Boolean
+        Dim bTkRegning As Boolean
+        Dim bTkDelregning As Boolean
+        Dim bTkDelOppgjor As Boolean
+
+        Try
+
+            ' The index decides the action. Indexes 70 to 75 share the same handler as the
+            ' visible buttons.
+            Dim index As Short = cmdStart.GetIndex(sender)
+
+            Select Case index
+
+                Case 0 'knappen for Pas og Fors
+                    Dim frmOp As New frmOpJour
+                    If frmOp.ShowDialog() = DialogResult.OK Then
+                        ' Settings are reloaded only when the options dialog returns OK.
+                        ' Everything below reads the fresh _recordSettings, so it must stay
+                        ' after this reload.
+                        _opusSettings = New OpusSetting(False)
+                        _recordSettings = _opusSettings.GetSettingGroup(RecordGroup.Journal)
+                        spesialistModus = _recordSettings(RecordSettings.SpecialistMode).ValueToBool
+                        ShowGraphics()
+
+                        ' The argument is the inverse of the setting: ExtendedTooth on calls
+                        ' InitSurfaces(False).
+                        If _recordSettings(RecordSettings.ExtendedTooth).ValueToBool Then
+                            JournalStatus1.RecordGraphics.RecordGraphicsUI.InitSurfaces(False)
+                        Else
+                            JournalStatus1.RecordGraphics.RecordGraphicsUI.InitSurfaces(True)
+                        End If
+
+                        PosSpesialist()
+
+                        If OpusLang = 2 Then
+                            If _recordSettings(RecordSettings.UseCaseCariesJournal).ValueToBool Then
+                                gradertKariesModus = True
+                                JournalStatus1.ExtendedCaries = True
+                            Else
+                                gradertKariesModus = False
+                                JournalStatus1.ExtendedCaries = False
+                            End If
+                        Else
+                            If _recordSettings(RecordSettings.UseCaseCariesJournal).ValueToBool Then
+                                gradertKariesModus = True
+                                JournalStatus1.ExtendedCaries = True
+                            Else
+                                JournalStatus1.ExtendedCaries = False
+                            End If
+                        End If
+                    End If
+
+                Case 1 'Diverse knappen
+                    ' Right click opens the X-ray link menu; any other button starts the X-ray
+                    ' tool directly.
+                    If e.Button = MouseButtons.Right Then
+                        ShowXRayLinkMenu()
+                    Else
+                        ' Cases 70 to 75 make the same call and differ only in the mode string
+                        ' and the last flag.
+                        StartNorrador(Me.Handle.ToInt32, 0, V8Hybrid, "", False)
+                    End If
+
+                Case 2 'Utskr knappen
+                    ' With no rows in DV nothing is printed, and the user gets a warning
+                    ' instead.
+                    If DV.rowcount > 0 Then
+                        mainOpus.GLBLong = 0
+                        ' A patient with Code1 > 0 gets the full print menus; otherwise the
+                        ' menus are reduced and, for other views, the journal is printed at
+                        ' once.
+                        If objPas.Code1 > 0 Then
+                            ' "P" uses the planned-print menu; "U" and an empty value share
+                            ' the performed-print menu.
+                            Select Case jrVisning
+                                Case "P"
+                                    If OpusLang = 1 Then
+                                        mnuPreRequest.Visible = True
+                                        mnuValidateTVR2008.Visible = True
+                                        mnuPreRequestTVR2008.Visible = True
+                                        mnuPreRequestSTBTVR2008.Visible = True
+                                        mnuKjOrtBehAvtale.Visible = False
+                                    Else
+                                        mnuKjOrtBehAvtale.Visible = objWkr.KjOrt
+                                    End If
+                                    If OpusLang = 4 Then
+                                        mnuSjukraApplication.Visible = True
+                                    End If
+                                    ' When printing is started from outside, the menu is
+                                    ' placed with offsets relative to the form instead of
+                                    ' being anchored to the button.
+                                    If bPrintFromOutside Then
+                                        Me.mPlanlagtUtskr.Show(Me, New Point(Me.ToolStripContainer1.ContentPanel.Left + Me._pic_2.Left + _cmdStart_2.Left, 0))
+                                    Else
+                                        Me.mPlanlagtUtskr.Show(Me._cmdStart_2, New Point(Me._cmdStart_2.Width, 0))
+                                    End If
+                                    ' The menu is shown and events are pumped before GLBLong
+                                    ' is read. The Select Case below acts on whatever value
+                                    ' GLBLong holds at that point.
+                                    Application.DoEvents()
+
+                                    Select Case mainOpus.GLBLong
+                                        Case 1 'Print Pasientliste
+                                            ' For the patient list, line options 0 to 2 are
+                                            ' forced off and option 3 forced on, all locked so
+                                            ' the user cannot change them.
+                                            Dim frmJrn As New frm_rptJournal
+                                            frmJrn.chkLinjer(0).CheckState = CheckState.Unchecked
+                                            frmJrn.chkLinjer(0).Enabled = False
+                                            frmJrn.chkLinjer(1).CheckState = CheckState.Unchecked
+                                            frmJrn.chkLinjer(1).Enabled = False
+                                            frmJrn.chkLinjer(2).CheckState = CheckState.Unchecked
+                                            frmJrn.chkLinjer(2).Enabled = False
+                                            frmJrn.chkLinjer(3).CheckState = CheckState.Checked
+                                            frmJrn.chkLinjer(3).Enabled = False
+                                            frmJrn.ShowDialog()
+                                        Case 2 'Skriv kostnadsoverslag
+                                            PerformanceLogger.Instance.FeatureStarted("Show cost estimate", "cmdStart_Action")
+                                            ShowKostnadsoverslag()
+                                            VelgFraBase(True, False)
+                                    End Select
+                                Case "U", ""
+                                    'Skriv ut journal etter Utført jfr regelen
+                                    mnuPrintLists.Visible = objWkr.KjOrt
+                                    mHenvisning.Visible = True
+
+                                    ' The examination-form submenu is emptied each time this
+                                    ' menu opens, except for OpusLang 3, which keeps its
+                                    ' items.
+                                    If OpusLang <> 3 AndAlso mnuExaminationForm.MenuItems.Count > 0 Then
+                                        mnuExaminationForm.MenuItems.Clear()
+                                    End If
+
+                                    If OpusLang = 0 Then
+                                        mHenvisningOrto.Visible = True
+                                        mnuExaminationForm.Visible = True
+                                        mnuNav0807.Visible = True
+                                        mnuReports.Visible = True
+                                        mnuImplant.Visible = False
+                                        mnuAdverseReport.Visible = True
+                                        ' Both remittance items are enabled by read permission
+                                        ' alone, in either branch; visibility is decided
+                                        ' separately below.
+                                        mnuRemittanceHalsonet.Enabled = OpusGlobal.Instance.Permission.HasAccess(Entity.Remittance, Permission.Read)
+                                        mnuRemittanceResponse.Enabled = OpusGlobal.Instance.Permission.HasAccess(Entity.RemittanceResponse, Permission.Read)
+                                    Else
+                                        mHenvisningOrto.Visible = False
+                                        mnuNav0807.Visible = False
+                                        mnuRemittanceHalsonet.Enabled = OpusGlobal.Instance.Permission.HasAccess(Entity.Remittance, Permission.Read)
+                                        mnuRemittanceResponse.Enabled = OpusGlobal.Instance.Permission.HasAccess(Entity.RemittanceResponse, Permission.Read)
+                                    End If
+
+                                    mTeknikerseddel.Visible = True
+                                    mEpikrise.Visible = True
+                                    mMal.Visible = True
+                                    mDocSystem.Visible = True
+                                    If OpusLang = 1 Then
+                                        mnuValidateTVR20082.Visible = True
+                                        mnuExaminationForm.Visible = True
+                                        mnuReports.Visible = False
+                                        ' The remittance items become visible only on the
+                                        ' latest application type or with Swedish remittance.
+                                        If OpusGlobal.Instance().App.MinorType = MinorApplicationType.LatestOPUSVersion OrElse OpusGlobal.Instance().IsSwedishRemittance() Then
+                                            mnuRemittanceHalsonet.Visible = True
+                                            mnuRemittanceResponse.Visible = True
+                                        End If
+                                        mnuTreatmentRequest.Visible = True
+                                    ElseIf OpusLang = 3 Then
+                                        mnuExaminationForm.Visible = True
+                                        mnuReports.Visible = True
+                                        mnuImplant.Visible = True
+                                        mnuAdverseReport.Visible = False
+
+                                        mnuRemittanceHalsonet.Visible = False
+                                        mnuRemittanceResponse.Visible = False
+                                    End If
+                                    ' This runs after the language-specific settings, so a
+                                    ' temporary contact always hides these items whatever the
+                                    ' language branch made visible.
+                                    If objPas.ContactType = ContractType.TempContact Then
+                                        mHenvisning.Visible = False
+                                        mHenvisningOrto.Visible = False
+                                        mnuNav0807.Visible = False
+                                        mTeknikerseddel.Visible = False
+                                        mEpikrise.Visible = False
+                                        mnuReports.Visible = False
+                                    End If
+
+                                    If bPrintFromOutside Then
+                                        Me.mUtførtUtskr.Show(Me, New Point(Me.ToolStripContainer1.ContentPanel.Left + Me.ToolStripContainer1.ContentPanel.Left + Me._pic_2.Left + _cmdStart_2.Left, 0))
+                                    Else
+                                        Me.mUtførtUtskr.Show(Me._cmdStart_2, New Point(Me._cmdStart_2.Width, 0))
+                                    End If
+                                    Application.DoEvents()
+                                Case Else
+                                    mnuPrintLists.Visible = False
+                                    mHenvisning.Visible = False
+                                    mHenvisningOrto.Visible = False
+                                    mnuNav0807.Visible = False
+                                    mTeknikerseddel.Visible = False
+                                    mEpikrise.Visible = False
+                                    mMal.Visible = False
+                                    mDocSystem.Visible = False
+                                    mnuReports.Visible = False
+                                    If OpusLang = 1 Then
+                                        mnuExaminationForm.Visible = False
+                                        mnuReports.Visible = False
+                                    End If
+                                    If bPrintFromOutside Then
+                                        Me.mUtførtUtskr.Show(Me, New Point(Me._pic_2.Left + _cmdStart_2.Left, 0))
+                                    Else
+                                        Me.mUtførtUtskr.Show(Me._cmdStart_2, New Point(Me._cmdStart_2.Width, 0))
+                                    End If
+                                    Application.DoEvents()
+                            End Select
+                        Else
+                            Select Case jrVisning
+                                Case "P"
+                                    mnuKjOrtBehAvtale.Visible = False
+                                    mnuPreRequest.Visible = False
+                                    mnuValidateTVR2008.Visible = False
+                                    mnuPreRequestTVR2008.Visible = False
+                                    mnuPreRequestSTBTVR2008.Visible = False
+                                    If bPrintFromOutside Then
+                                        Me.mPlanlagtUtskr.Show(Me, New Point(Me.ToolStripContainer1.ContentPanel.Left + Me._pic_2.Left + _cmdStart_2.Left, 0))
+                                    Else
+                                        Me.mPlanlagtUtskr.Show(Me._cmdStart_2, New Point(Me._cmdStart_2.Width, 0))
+                                    End If
+                                    Application.DoEvents()
+                                Case "U", ""
+                                    mnuPrintLists.Visible = False
+                                    mnuValidateTVR20082.Visible = False
+                                    mHenvisning.Visible = False
+                                    mHenvisningOrto.Visible = False
+                                    mnuNav0807.Visible = False
+                                    mTeknikerseddel.Visible = False
+                                    mEpikrise.Visible = False
+                                    mnuReports.Visible = False
+                                    mnuImplant.Visible = False
+                                    If bPrintFromOutside Then
+                                        Me.mUtførtUtskr.Show(Me, New Point(Me.ToolStripContainer1.ContentPanel.Left + Me._pic_2.Left + _cmdStart_2.Left, 0))
+                                    Else
+                                        Me.mUtførtUtskr.Show(Me._cmdStart_2, New Point(Me._cmdStart_2.Width, 0))
+                                    End If
+                                    Application.DoEvents()
+                                Case Else
+                                    SkrivJournal(False)
+                            End Select
+                        End If
+                        ' Cleared so a later reader of GLBLong does not see this menu's
+                        ' choice.
+                        mainOpus.GLBLong = 0
+                    Else
+                        Call UserMessage.ShowWarning(Me, LoadResString(4008)) 'Ingen pasienter for utskrift!
+                    End If
+
+
+                Case 3 'slett knappen
+                    Slett()
+
+                ' Cases 4, 5 and 7 do nothing here apart from the common button refresh below.
+                Case 4 'røntgen knappen
+
+                Case 5 'hjelp knappen
+
+                Case 7
+
+                Case 6 'Den siste knappen
+                    ' Skipped when button 6 sits at the same X position as a visible button 2,
+                    ' so a click there does not start the tool.
+                    If Not (_cmdStart_6.Location.X = _cmdStart_2.Location.X And _cmdStart_2.Visible = True) Then
+                        If e.Button = MouseButtons.Right Then
+                            ShowDenToolMenu()
+                        Else
+                            Dentool.StartDenTool(0)
+                        End If
+                    End If
+
+                Case 70 'Norrador
+                    StartNorrador(Me.Handle.ToInt32, 0, V8Hybrid, "", False)
+                Case 71 'norrador siste
+                    StartNorrador(Me.Handle.ToInt32, 0, V8Hybrid, "S", True)
+
+                Case 72 'norrador siste
+                    StartNorrador(Me.Handle.ToInt32, 0, V8Hybrid, "R0", True)
+
+                Case 73 'norrador siste
+                    StartNorrador(Me.Handle.ToInt32, 0, V8Hybrid, "E0", True)
+
+                Case 74 'norrador siste
+                    StartNorrador(Me.Handle.ToInt32, 0, V8Hybrid, "E2", True)
+
+                Case 75 'norrador siste
+                    StartNorrador(Me.Handle.ToInt32, 0, V8Hybrid, "E3", True)
+
+                Case 8 'CTakt
+                    If e.Button = MouseButtons.Right Then
+                        Me.mnuCTakt.Show(Me._cmdStart_8, New Point(Me._cmdStart_8.Width, 0))
+                        Application.DoEvents()
+                    Else
+                        OpenCTakt()
+                    End If
+
+                ' GLBLong is cleared before the menu and read after it: 1 reinitialises the
+                ' registration and reloads, 2, 4, 5 and 6 run the marking routines, and any
+                ' other value does nothing.
+                Case 9 'Dagens aksjon
+                    mainOpus.GLBLong = 0
+                    Me.VelgM.Show(Me._cmdStart_9, New Point(Me._cmdStart_9.Width, 0))
+                    Application.DoEvents()
+                    If mainOpus.GLBLong = 1 Then
+                        JOURNAL1.InitierJournalReg()
+                        VelgFraBase(True, False)
+                    ElseIf mainOpus.GLBLong = 2 Then
+                        Merk20T()
+                    ElseIf mainOpus.GLBLong = 4 Then
+                        MerkAlleOver()
+                    ElseIf mainOpus.GLBLong = 5 Then
+                        MerkAlleUnder()
+
+                    ElseIf mainOpus.GLBLong = 6 Then
+                        Merk28T()
+                    End If
+                    mainOpus.GLBLong = 0
+
+                ' Settlement with the health insurer depends on OpusLang. Each branch that
+                ' leaves with Exit Sub skips the reload, the button refresh and the clearing
+                ' of bPrintFromOutside at the end.
+                Case 10 '---SLUTT
+                    Select Case OpusLang
+                        Case 1
+                            If Not OpenSeTVR(InsuranceSystemType.NotSet, 0) Then
+                                Exit Sub
+                            End If
+
+                        Case 0
+                            ' By default only non-reversed lines are settled.
+                            Dim linjeT As Norsk.LinjeTyper = Norsk.LinjeTyper.IkkeTilbakefort
+                            If ModifierKeys = Keys.Control Then
+                                ' Holding Ctrl alone (not Ctrl with another modifier) switches
+                                ' to settling reversed lines, but only after a code check. The
+                                ' prompt shows pubCID × 2, and the answer must equal pubCID ×
+                                ' 2 × today's date as an OLE Automation serial at midnight.
+                                ' Example: pubCID 7 makes the prompt show 14; if today's
+                                ' serial is 45000, the answer must be 630000. Any other answer
+                                ' leaves without doing anything.
+                                If Val(InputBox("Oppgjør av tilbakeførte linjer" & vbLf & vbLf & LoadResString(4092) & vbLf & vbLf & LoadResString(4094) & ": " & CStr(Val(CStr(pubCID)) * 2))) = Val(CStr(pubCID)) * 2 * DateValue(VB6.Format(Now, "Short Date")).ToOADate Then
+                                    linjeT = Norsk.LinjeTyper.Tilbakefort
+                                Else
+                                    Exit Sub
+                                End If
+                            End If
+                            Dim rs As ADODB.Recordset
+                            Dim LinjerBETmp As String
+
+                            'HELFO nytt oppgjør
+                            mnuHelfoSoknad.Visible = False
+                            mnuHelfoSoknadTillegg.Visible = False
+                            mnuHelfoDeloppgjor.Visible = False
+                            mnuHelfoOppgjor.Visible = False
+                            mnuHelfoDelregning.Visible = False
+                            mnuHelfoRegning.Visible = False
+                            bTkSoknad = False
+                            bTkSoknadTillegg = False
+                            bTkDelOppgjor = False
+                            bTkDelregning = False
+                            bTkOppgjor = False
+                            bTkRegning = False
+
+                            ' When iVenstreKnapp is 3 no counting is done, all flags stay
+                            ' False, and the warning below is always shown.
+                            If iVenstreKnapp <> 3 Then
+                                If Norsk.AntallTSoknader(bTkSoknadTillegg, False, False, False, pubCID, GLBPID, Norsk.OpusNRefType.Ingen, True, False) > 0 Then
+                                    bTkSoknad = True
+                                End If
+                                If Norsk.AntallTRegninger(bTkDelOppgjor, True, False, pubCID, GLBPID, False, True, linjeT) > 0 Then
+                                    bTkOppgjor = True
+                                End If
+                                If Norsk.AntallTRegninger(bTkDelregning, False, False, pubCID, GLBPID, False, True, linjeT) > 0 Then
+                                    bTkRegning = True
+                                End If
+
+                            End If
+
+                            ' With nothing found only the warning is shown. The queries and
+                            ' the popup below are skipped because every flag is False, and the
+                            ' branch then leaves.
+                            If bTkSoknad = False And bTkOppgjor = False And bTkRegning = False Then
+                                Call UserMessage.ShowWarning(Me, "Finner ingen aktuelle journalposter")
+                            Else
+
+                                ' A new popup is built on every click. It gets one item per
+                                ' sub-type found, plus one item per dentist added by the
+                                ' queries below.
+                                HelfoPopUp = New ContextMenuStrip
+                                HelfoPopUp.Text = "HELFO"
+
+                                If bTkSoknad = True Then
+                                    Dim mnuTk As New ToolStripMenuItem With {.Text = "Tannlegeerklæring ved yrkesskade", .Name = "mnuHelfoSoknad"}
+                                    AddHandler mnuTk.Click, AddressOf HelfoItem_Clicked
+                                    HelfoPopUp.Items.Add(mnuTk)
+                                End If
+                                If bTkSoknadTillegg = True Then
+                                    Dim mnuTk As New ToolStripMenuItem With {.Text = "Tilleggssøknad", .Name = "mnuHelfoSoknadTillegg"}
+                                    AddHandler mnuTk.Click, AddressOf HelfoItem_Clicked
+                                    HelfoPopUp.Items.Add(mnuTk)
+                                End If
+                                If bTkDelOppgjor = True Then
+                                    Dim mnuTk As New ToolStripMenuItem With {.Text = "Deloppgjør", .Name = "mnuHelfoDeloppgjor"}
+                                    AddHandler mnuTk.Click, AddressOf HelfoItem_Clicked
+                                    HelfoPopUp.Items.Add(mnuTk)
+                                End If
+
+                                If bTkOppgjor = True Then
+                                    Dim mnuTk As New ToolStripMenuItem With {.Text = "Oppgjør", .Name = "mnuHelfoOppgjor"}
+                                    AddHandler mnuTk.Click, AddressOf HelfoItem_Clicked
+                                    HelfoPopUp.Items.Add(mnuTk)
+                                End If
+
+                                If bTkDelregning = True Then
+                                    Dim mnuTk As New ToolStripMenuItem With {.Text = "Delregning", .Name = "mnuHelfoDelregning"}
+                                    AddHandler mnuTk.Click, AddressOf HelfoItem_Clicked
+                                    HelfoPopUp.Items.Add(mnuTk)
+                                End If
+
+                                If bTkRegning = True Then
+                                    Dim mnuTk As New ToolStripMenuItem With {.Text = "Regning", .Name = "mnuHelfoRegning"}
+                                    AddHandler mnuTk.Click, AddressOf HelfoItem_Clicked
+                                    HelfoPopUp.Items.Add(mnuTk)
+                                End If
+
+                                If bTkSoknad = True Then
+                                    mnuHelfoSoknad.Visible = True
+                                End If
+                                If bTkSoknadTillegg = True Then
+                                    mnuTkSoknadTillegg.Visible = True
+                                End If
+                                If bTkOppgjor = True Then
+                                    mnuHelfoOppgjor.Visible = True
+                                End If
+                                If bTkRegning = True Then
+                                    mnuHelfoRegning.Visible = True
+                                End If
+                                If bTkDelregning = True Then
+                                    mnuHelfoDelregning.Visible = True
+                                End If
+                                If bTkDelOppgjor = True Then
+                                    mnuHelfoDeloppgjor.Visible = True
+                                End If
+                                Application.DoEvents()
+                            End If
+
+                            ' OrgKode separates the lines: NULL means not reversed, a value
+                            ' means reversed. Begge applies no filter.
+                            Select Case linjeT
+                                Case Norsk.LinjeTyper.Begge
+                                    LinjerBETmp = ""
+                                Case Norsk.LinjeTyper.IkkeTilbakefort
+                                    LinjerBETmp = " AND (OrgKode IS NULL) "
+                                Case Norsk.LinjeTyper.Tilbakefort
+                                    LinjerBETmp = " AND (NOT (OrgKode IS NULL)) "
+                            End Select
+
+                            ' Lists each treating dentist once (GROUP BY) who has priced,
+                            ' distributed lines with no TVRID and not in status P, STP or STU.
+                            ' Settlement lines are those debited 'D', or 'F' with FKHon set.
+                            If bTkOppgjor Then
+                                rs = New ADODB.Recordset
+                                ' Hent ut forskjellige Frvlgere som begrenser ValgListen
+                                rs.Open("SELECT Journal.BID, Employee.DisplayedName " _
+                                    & "FROM Journal INNER JOIN Employee ON Journal.BID = Employee.EmployeeLicenseID " _
+                                    & "WHERE RID = " & pubCID & " AND PID = " & GLBPID & " AND Kode > 0 AND (NOT Hon IS NULL OR NOT FKHon IS NULL) AND NOT Fordeling IS NULL " _
+                                    & "AND (Debitering IN ('D') OR (Debitering IN ('F') AND NOT FKHon IS NULL)) " _
+                                    & "AND (NOT STATUS IN('P','STP','STU')) AND TVRID IS NULL " & LinjerBETmp & " GROUP BY Journal.BID, Employee.DisplayedName", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+                                Dim ms As ToolStripMenuItem
+                                Do While rs.EOF = False
+                                    ' Name gets prefix D and Tag packs "1|BID|line type". CStr
+                                    ' of the enum gives its number, so the parts are split on
+                                    ' "|" when read.
+                                    ms = New ToolStripMenuItem With {.Text = rs.Fields("DisplayedName").Value,
+                                          .Name = "D" & rs.Fields("BID").Value,
+                                          .Tag = "1|" & rs.Fields("BID").Value & "|" & CStr(linjeT)}
+                                    ' True marks the item as a settlement entry; the bill
+                                    ' entries below pass False.
+                                    HelfoAddMenuItem(ms, True)
+                                    rs.MoveNext()
+                                Loop
+
+                            End If
+                            ' Same filter as above, but for bill lines: Debitering NULL or
+                            ' empty, or 'F' with FKHon1 set. Their items use prefix R and kind
+                            ' 2.
+                            If bTkRegning Then
+                                rs = New ADODB.Recordset
+                                ' Hent ut forskjellige Frvlgere som begrenser ValgListen
+                                rs.Open("SELECT Journal.BID, Employee.DisplayedName " _
+                                    & "FROM Journal INNER JOIN Employee ON Journal.BID = Employee.EmployeeLicenseID " _
+                                    & "WHERE RID = " & pubCID & " AND PID = " & GLBPID & " AND Kode > 0 AND (NOT Hon IS NULL OR NOT FKHon IS NULL) AND NOT Fordeling IS NULL " _
+                                    & "AND ((Debitering IS NULL OR Debitering IN ('')) OR (Debitering IN ('F') AND NOT FKHon1 IS NULL)) " _
+                                    & "AND (NOT STATUS IN('P','STP','STU')) AND TVRID IS NULL " & LinjerBETmp & " GROUP BY Journal.BID, Employee.DisplayedName", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+                                Dim ms As ToolStripMenuItem
+                                Do While rs.EOF = False
+                                    ms = New ToolStripMenuItem With {.Text = rs.Fields("DisplayedName").Value,
+                                          .Name = "R" & rs.Fields("BID").Value,
+                                          .Tag = "2|" & rs.Fields("BID").Value & "|" & CStr(linjeT)}
+                                    HelfoAddMenuItem(ms, False)
+                                    rs.MoveNext()
+                                Loop
+                            End If
+
+                            ' The popup is shown only when at least one kind was found.
+                            If bTkSoknad Or bTkOppgjor Or bTkRegning Then
+                                HelfoPopUp.Visible = True
+                                HelfoPopUp.Show(Me._cmdStart_10, New Point(CInt(Me._cmdStart_10.Width / 2), CInt(Me._cmdStart_10.Height / 2 - Me.mnuHelfoPopUp.Height)))
+                            End If
+                            Application.DoEvents()
+                            ' Leaving here skips VelgFraBase, SettKnapper and the clearing of
+                            ' bPrintFromOutside below.
+                            Exit Sub
+
+                        ' Here all items start visible and are hidden per flag. The choice
+                        ' comes back through GLBLong, which is cleared first.
+                        Case 4
+                            mainOpus.GLBLong = 0
+                            mnuTkSoknad.Visible = True
+                            mnuTkSoknadTillegg.Visible = True
+                            mnuTkOppgjor.Visible = True
+                            mnuTkRegning.Visible = True
+                            mnuTkDelregning.Visible = True
+                            mnuTkDelOppgjor.Visible = True
+
+                            If iVenstreKnapp <> 3 Then
+                                If AntallTSoknaderIs(bTkSoknadTillegg, False, False, False, pubCID, GLBPID, Norsk.OpusNRefType.Ingen, True, False) > 0 Then
+                                    bTkSoknad = True
+                                End If
+                                AntallTRegningerIs(bTkDelOppgjor, True, False, pubCID, GLBPID, False, True)
+                                If AntallTRegningerIs(bTkDelregning, False, False, pubCID, GLBPID, False, True) > 0 Then
+                                    bTkRegning = True
+                                End If
+                            End If
+
+                            If bTkSoknad = False And bTkOppgjor = False And bTkRegning = False Then
+                                Call UserMessage.ShowWarning(Me, "Finn ekkert beint uppgjör!")
+                            Else
+                                If bTkSoknad = False Then
+                                    mnuTkSoknad.Visible = False
+                                End If
+                                If bTkSoknadTillegg = False Then
+                                    mnuTkSoknadTillegg.Visible = False
+                                End If
+                                If bTkOppgjor = False Then
+                                    mnuTkOppgjor.Visible = False
+                                End If
+                                If bTkRegning = False Then
+                                    mnuTkRegning.Visible = False
+                                End If
+                                If bTkDelregning = False Then
+                                    mnuTkDelRegning.Visible = False
+                                End If
+                                If bTkDelOppgjor = False Then
+                                    mnuTkDelOppgjor.Visible = False
+                                End If
+                                mnuTkPopup.Show(Me._cmdStart_10, New Point(Me._cmdStart_10.Width, 0))
+                                Application.DoEvents()
+                            End If
+
+                            ' Runs whether or not anything was found.
+                            ValidateIsCompensation()
+
+                            ' 1 opens direct settlement, 2 opens reconciliation on the same
+                            ' form with DirekteOppgjor False, and 3 opens the application form
+                            ' for all entries. Each form is disposed when it closes.
+                            Select Case mainOpus.GLBLong
+                                Case 1 'Oppgjør
+                                    Using frmOpp As New frmIsTrygdRegning
+                                        frmOpp.DirekteOppgjor = True
+                                        frmOpp.ShowDialog()
+                                    End Using
+                                Case 2 'Avregning
+                                    Using frmAvr As New frmIsTrygdRegning
+                                        frmAvr.DirekteOppgjor = False
+                                        frmAvr.ShowDialog()
+                                    End Using
+                                Case 3 'Sp Søknad
+                                    Using frmSoknad As New frmIsTrygdSoknad
+                                        frmSoknad.Alle = True
+                                        frmSoknad.ShowDialog()
+                                    End Using
+                            End Select
+                            mainOpus.GLBLong = 0
+
+                    End Select
+
+                    ' Reloads the journal after settlement, so changes made in the forms are
+                    ' shown.
+                    VelgFraBase(True, False)
+
+                Case 11 'Combobox -- Utført
+                    MerkUtført()
+            End Select
+            ' Buttons are refreshed only when a patient with Code1 > 0 is loaded.
+            If objPas.Code1 > 0 Then
+                SettKnapper(iVenstreKnapp)
+            End If
+
+            bPrintFromOutside = False
+        Catch ex As Exception
+
+            ' Cleared here too, so an error does not leave the outside-print placement active
+            ' for the next click.
+            bPrintFromOutside = False
+            MyBase.HandleError(ex)
+            VisErr(Me, ex, "Journal.cmdStart_Click")
+
+        End Try
+    End Sub
+
+    ' From Journal.frm.3.vb; waits for: Type 'frmMottaHenvisning' is not defined.
+	''' <summary>
+	''' Registers a received epicrisis. A new journal line is added only when the dialog returns OK
+	''' and has left a non-empty GLBString.
+	''' </summary>
+	Friend Sub MotEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotEpikrise.Click
+        Try
+            Dim Res As System.Windows.Forms.DialogResult
+            ' Cleared first, so a value left behind by an earlier dialog cannot trigger a new
+            ' line.
+            GLBString = ""
+            Dim f As New frmMottaHenvisning()
+            f.FrmType = frmMottaHenvisning.FormType.Epicrise
+            Res = f.ShowDialog()
+            ' Repaints the journal after the modal dialog closes and before the new line is added.
+            Refresh()
+            If Res = System.Windows.Forms.DialogResult.OK And GLBString <> "" Then
+                Call InitNyJrLn(22850, 0, False, 0, Nothing, 0, 1, Nothing)
+            End If
+            ' Reset on every path that does not throw, whether or not a line was added.
+            GLBLong = 0
+
+        Catch ex As Exception
+            HandleError(ex)
+        End Try
+	End Sub
+
+    ' From Journal.frm.3.vb; waits for: Type 'frmMottaHenvisning' is not defined.
+    ''' <summary>
+    ''' Registers a received referral. Users without Add permission on ReceivedReferral get an
+    ''' information message, and GLBLong is reset without opening the dialog.
+    ''' </summary>
+    Public Sub OpenReceivedReferal()
+        Dim f As frmMottaHenvisning
+        Dim Res As System.Windows.Forms.DialogResult
+        Dim d As Date?
+        If Not PermissionProvider.HasAccess(OPUS.Global.OpusGlobal.Instance.Permission, Main.Entity.ReceivedReferral, Main.Permission.Add) Then
+            UI.General.UserMessage.ShowInformation(Me, LoadResString("NoPermissionReferenceRegistration"))
+            GLBLong = 0
+            Exit Sub
+        End If
+
+        GLBString = ""
+        f = New frmMottaHenvisning()
+        f.FrmType = frmMottaHenvisning.FormType.Referall
+        If (objWkr.KjOrt AndAlso objPas.KjOrt) Then
+            'Set referal date to today
+            f.dtpHenvisningsDato.Value = Today
+            f.dtpHenvisningsDato.Value = Nothing
+        End If
+        Res = f.ShowDialog()
+        ' Taken before the OK check, so a cancelled dialog also overwrites the previous value.
+        Me.addFilesToRemittance = f.addFilesToRemittance
+        Refresh()
+        If Res = System.Windows.Forms.DialogResult.OK And GLBString <> "" Then
+            ' The referral date is optional. When the picker is empty, d stays Nothing and is
+            ' passed on as such.
+            If (f.dtpHenvisningsDato.Value Is Nothing) = False Then
+                d = CType(f.dtpHenvisningsDato.Value, Date)
+            End If
+            ' The new line is created only on OK with a non-empty GLBString.
+            Call InitNyJrLn(22150, 0, True, Nothing, System.Guid.Empty, Nothing, 1, d)
+        End If
+        ' Reset after the dialog, whether or not a line was added.
+        GLBLong = 0
+    End Sub
+
+    ' From Journal.frm.3.vb; waits for: Type 'frm_rptTekster' is not defined.
+	Friend Sub mRediger_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mRediger.Click
+		Try
+            ' The business's own BLID is used only when company-specific report texts are enabled.
+            ' Otherwise 0 is passed.
+            Dim BLId As Integer = If(OPUS.Global.OpusGlobal.Instance.ActiveBusiness.UseCompanySpecificReportTexts, OPUS.Global.OpusGlobal.Instance.ActiveBusiness.BLID, 0)
+            ' A form shown with ShowDialog is hidden, not disposed, when it closes. The Using
+            ' block disposes it.
+            Using f = New frm_rptTekster(BLId)
+                f.ShowDialog()
+            End Using
+
+        Catch ex As Exception
+            HandleError(ex)
+        End Try
+
+	End Sub
+
+    ' From Journal.frm.3.vb; waits for: 'frmRecordInfo' is not declared. It may be inaccessible due to its protection level.
+	Friend Sub mVivJrTxt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mVivJrTxt.Click
+        ' Shows the shared DefInstance modally, so the journal waits until it is closed.
+        frmRecordInfo.DefInstance.ShowDialog()
+    End Sub
+
+    ' From Journal.frm.4.vb; waits for: Type 'frmChangeTechnicianAmount' is not defined.
+    Private Sub mnuChangeTechnicianAmount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+
+            GLBLong = 0
+
+            Dim dblBaseTechnicanAmount = CSng(IkkeNullTall(objJr.rs.Fields("Hon").Value))
+
+            Dim dblNewTechnicanAmount = CSng(IkkeNullTall(objJr.rs.Fields("TechnicanAmount").Value))
+
+            Dim hasAlreadyMadeCorrection = CheckIfRowHasCorrectedDentalTechnicianAmount(CInt(objJr.rs.Fields("ID").Value))
+
+            Dim fChangeTechnicianAmount As New frmChangeTechnicianAmount(dblNewTechnicanAmount, dblBaseTechnicanAmount, hasAlreadyMadeCorrection)
+
+            ' Cancelling the dialog leaves everything unchanged. The original row is marked only
+            ' after OK.
+            If fChangeTechnicianAmount.ShowDialog() <> DialogResult.OK Then
+                Return
+            End If
+
+            dblNewTechnicanAmount = fChangeTechnicianAmount.TechnicianAmout
+
+            ' The original row is marked before the new rows are posted. If posting fails later,
+            ' it stays marked.
+            MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(objJr.rs.Fields("ID").Value), CStr(objJr.rs.Fields("Tekst").Value), CType(objJr.rs.Fields("Kode").Value, Short))
+
+            ' Remove all tech amount
+            Dim rs As New ADODB.Recordset
+            ' WHERE 0 = 1 returns no rows but gives the column layout. The keyset cursor with
+            ' optimistic locking allows AddNew.
+            rs.Open("SELECT * FROM Journal WHERE 0 = 1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+            rs.AddNew()
+
+            InitNewCorrectedDentalTechnicianRow(rs)
+
+            ' The reversing row negates the original amounts; Hon 500 becomes -500. A null value
+            ' leaves the field unset.
+            If Not IsDBNull(objJr.rs.Fields("Hon").Value) Then
+                ' Remove Amount
+                rs.Fields("Hon").Value = -CType(objJr.rs.Fields("Hon").Value, Single)
+            End If
+
+            If Not IsDBNull(objJr.rs.Fields("TechnicanAmount").Value) Then
+                ' Remove Amount
+                rs.Fields("TechnicanAmount").Value = -CType(objJr.rs.Fields("TechnicanAmount").Value, Single)
+            End If
+
+            rs.Fields("Tekst").Value = (ProjectResources.frmJournal_Adjusted & " " & Now.ToShortDateString & ": ") + objJr.rs.Fields("Tekst").Value
+
+            If OpusLang = OpusLanguage.English Then
+                rs.Fields("Fordeling").Value = "P"
+            End If
+
+            rs.Update()
+
+            ' The new ID is read after Update, from the same recordset.
+            MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(rs.Fields("ID").Value), CStr(rs.Fields("Tekst").Value), CType(rs.Fields("Kode").Value, Short))
+
+            rs.Close()
+
+            ' Add the adjustment row
+            rs = New ADODB.Recordset
+            rs.Open("SELECT * FROM Journal WHERE 0 = 1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+            rs.AddNew()
+
+            InitNewCorrectedDentalTechnicianRow(rs)
+
+            ' Only TechnicanAmount is set on this row here. For example, original 200, reversing
+            ' -200 and adjustment 250 give a net of 250.
+            rs.Fields("TechnicanAmount").Value = dblNewTechnicanAmount
+
+            rs.Fields("Tekst").Value = (ProjectResources.frmJournal_Adjustment & " " & Now.ToShortDateString & ": ") + objJr.rs.Fields("Tekst").Value
+
+            If OpusLang = OpusLanguage.English Then
+                rs.Fields("Fordeling").Value = "P"
+            End If
+
+            rs.Update()
+
+            MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(rs.Fields("ID").Value), CStr(rs.Fields("Tekst").Value), CType(rs.Fields("Kode").Value, Short))
+
+            rs.Close()
+
+            ' The forms are refreshed so the two new rows show.
+            OpusGlobal.Instance.DoRefreshDentalForms(Me, True, False)
+
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "Journal.mnuChangeTechnicianAmount_Click")
+        End Try
+    End Sub
+
+End Class
