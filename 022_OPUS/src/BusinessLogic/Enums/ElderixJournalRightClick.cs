@@ -9,6 +9,8 @@ namespace OPUS.BusinessLogic.Enums
         EpicrisisReceived,
         ReceiptNormal,
         ReceiptDetailed,
-        ShowOnlyMenu
+        ShowOnlyMenu,
+        // The plain journal right-click menu: 007 Journal's ShowRightClickMenu takes it as its default argument (new member, at the end).
+        Default
     }
 }
