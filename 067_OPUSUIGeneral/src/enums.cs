@@ -43,7 +43,9 @@ namespace OPUS.UI.General
 		// The same for the names 039's designers pass.
 		TextBoxType = General, FieldNumeric = General, E_date = General, LöpNummer = General,
 		// The names 053's designers pass; likewise General.
-		CboString = General, GeneralTextFields = General, Region = General, ValidateFieldType = General
+		CboString = General, GeneralTextFields = General, Region = General, ValidateFieldType = General,
+		// The names 007's frm_Tekniker designer pieces pass; likewise General.
+		TextWithoutNumber = General, FTcur = General
 	}
 
 	/// <summary>
