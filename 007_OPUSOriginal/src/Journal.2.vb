@@ -63,6 +63,13 @@ Partial Public Class Journal
 
 
     ''' <summary>
+    ''' Runs the Load handler so the form is set up without being shown.
+    ''' </summary>
+    Friend Sub InitializeNoShow()
+        Journal_Load(Me, New System.EventArgs())
+    End Sub
+
+    ''' <summary>
     ''' Sets the numbers for the columns on the highest seq
     ''' </summary>
     Private Sub SetColNumber()

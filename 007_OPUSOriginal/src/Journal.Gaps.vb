@@ -3982,14 +3982,6 @@ Partial Public Class Journal
         MyBase.Dispose(Disposing)
     End Sub
 
-    ' From Journal.2.vb; waits for: 'Journal_Load' is not declared. It may be inaccessible due to its protection level.
-    ''' <summary>
-    ''' Runs the Load handler so the form is set up without being shown.
-    ''' </summary>
-    Friend Sub InitializeNoShow()
-        Journal_Load(Me, New System.EventArgs())
-    End Sub
-
     ' From Journal.2.vb; waits for: 'GetCompensationSumTVR2008' is not a member of 'Svensk'.
     ''' <summary>
     ''' Walks the rows in table order and returns the high-cost amount for the rows after the last

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Service.vb; they wait for the forms/reports Avtrykk, CfgSkolekrets, FKassen, InngGiro2, Journal, Notatblokk, RPTRegn, Reseptutskrift, Utestående, frmAbonn, frmAnnouncementSearch, frmCfgAccLink, frmCfgBehJr, frmDefTrygd, frmDigitalNorrador, frmFritekstjournal, frmHenvList, frmOmsetn, frmOmsetn2, frmOpJour, frmPasientStat, frmPaymentView, frmRptFDoctorCert2, frmRptTHD, frmSelect, frmSnomedToothHealthStatus, frmTVR, frmTannlanradex, frmTimepriser, frmUtskriftFakturor, frmVelgKrets, frm_BehGrupper, frm_rptTekster, rptTilbud (issues 14, 15); members of left-out code AdminAuditDB, CDR, Dimaxis, GetByAccountingID, GetCompensationSumTVR2008, LoadGlbXRayLinks, OKToOpenBalance, PrintReport, QueryAuditDB, RollBackTVR, SendMessage, SieXML, SkrivNoSamleregning, SkrivNoSamleregning08, SkrivNoSamleregning09, SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema, SkrivNoTrygdSkjema08, SkrivNoTrygdSkjema09, SkrivNoTrygdSoknadStonadBidrag, SkrivNoTrygdSoknadYrkesskade, StartBetaling, StartCustomLink, StartDGXL, StartDenTool ...; what stands nowhere: Balanse.
+' Left out: members moved unchanged out of Service.vb; they wait for the forms/reports Avtrykk, CfgSkolekrets, FKassen, InngGiro2, Notatblokk, RPTRegn, Reseptutskrift, Utestående, frmAbonn, frmAnnouncementSearch, frmCfgAccLink, frmCfgBehJr, frmDefTrygd, frmDigitalNorrador, frmFritekstjournal, frmHenvList, frmOmsetn, frmOmsetn2, frmOpJour, frmPasientStat, frmPaymentView, frmRptFDoctorCert2, frmRptTHD, frmSelect, frmSnomedToothHealthStatus, frmTVR, frmTannlanradex, frmTimepriser, frmUtskriftFakturor, frmVelgKrets, frm_BehGrupper, frm_rptTekster, rptTilbud (issues 14, 15); members of left-out code AdminAuditDB, CDR, Dimaxis, GetByAccountingID, GetCompensationSumTVR2008, LoadGlbXRayLinks, OKToOpenBalance, PrintReport, QueryAuditDB, RollBackTVR, SendMessage, SieXML, SkrivNoSamleregning, SkrivNoSamleregning08, SkrivNoSamleregning09, SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema, SkrivNoTrygdSkjema08, SkrivNoTrygdSkjema09, SkrivNoTrygdSoknadStonadBidrag, SkrivNoTrygdSoknadYrkesskade, StartBetaling, StartCustomLink, StartDGXL, StartDenTool ...; what stands nowhere: Balanse.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
@@ -391,24 +391,6 @@ ErrorHandler:
         End Try
     End Function
 
-    ''' <summary>
-    ''' Returns Nothing when no patient is selected. Otherwise it returns the shared Journal
-    ''' instance, sized to the MDI parent's client area.
-    ''' </summary>
-    Function OpenDentalRecord(ByVal mdiParentClientSize As System.Drawing.Size) As Form Implements BusinessLogic.Interfaces.IClassicService.OpenDentalRecord
-        Try
-            OpenDentalRecord = Nothing
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-
-                OpenDentalRecord = Journal.DefInstance(mdiParentClientSize.Width, mdiParentClientSize.Height)
-
-            End If
-            Return OpenDentalRecord
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
     ''' <summary>
     ''' There is no Try here, so a constructor failure reaches the caller instead of VisErr.

@@ -645,4 +645,23 @@ ErrorHandler:
         End Try
         Return retVal
     End Function
+    ''' <summary>
+    ''' Returns Nothing when no patient is selected. Otherwise it returns the shared Journal
+    ''' instance, sized to the MDI parent's client area.
+    ''' </summary>
+    Function OpenDentalRecord(ByVal mdiParentClientSize As System.Drawing.Size) As Form Implements BusinessLogic.Interfaces.IClassicService.OpenDentalRecord
+        Try
+            OpenDentalRecord = Nothing
+            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
+
+                OpenDentalRecord = Journal.DefInstance(mdiParentClientSize.Width, mdiParentClientSize.Height)
+
+            End If
+            Return OpenDentalRecord
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
 End Class

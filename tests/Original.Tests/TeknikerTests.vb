@@ -16,3 +16,19 @@ Public Class TeknikerTests
     End Sub
 
 End Class
+
+' The technician order form (frm_Tekniker) is built with its teeth widget, and writes dates with dots.
+Public Class TeknikerFormTests
+
+    <Fact>
+    Public Sub FormIsBuiltAndWritesDatesWithDots()
+        Using f As New frm_Tekniker()
+            Assert.True(f.FormInitialized)
+            Assert.Equal("", f.dFormat("no date"))
+            Dim d As String = f.dFormat(New Date(2024, 3, 5))
+            Assert.DoesNotContain("/", d)
+            Assert.Contains("2024", d)
+        End Using
+    End Sub
+
+End Class
