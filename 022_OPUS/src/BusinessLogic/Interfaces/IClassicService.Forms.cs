@@ -37,7 +37,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetOpenCfgJrWksForm();
         System.Windows.Forms.Form GetCfgTrRefForm();
         System.Windows.Forms.Form GetDentalRecordStatForm(bool isStartedFromElderix = false);
-        System.Windows.Forms.Form OpenDentalRecord(System.Drawing.Size mdiParentClientSize);
         void DeleteRowFromRecord();
         System.Windows.Forms.Form GetPrescriptionForm();
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);

@@ -26,5 +26,7 @@ namespace OPUS.BusinessLogic.Interfaces
         void UpdateJournalAlert(long LID, long PID, long BID, long RID, string Reason);
         bool CheckIfActorIsSelected(OPUS.Data.Main.ActorType typeOfActor);
         short GetSQLServerVersion();
+        // 007 Service opens the dental record (Journal) for 056's main window.
+        System.Windows.Forms.Form OpenDentalRecord(System.Drawing.Size mdiParentClientSize);
     }
 }

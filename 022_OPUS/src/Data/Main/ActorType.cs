@@ -64,6 +64,8 @@ namespace OPUS.Data.Main
         Clinic = 57,
         TPFK = 58,
         PersonActor = 59,
-        FK65ActorID = 60
+        FK65ActorID = 60,
+        // The name 007's Service/Journal pass to CheckIfActorIsSelected for the active customer, a patient (new member).
+        cust = Patient
     }
 }
