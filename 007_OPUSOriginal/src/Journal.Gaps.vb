@@ -2291,7 +2291,7 @@ Partial Public Class Journal
         End Try
     End Sub
 
-    ' From Journal.16.vb; waits for: 'DocAlertNyJrLn' is not a member of 'RecordSettings'.
+    ' From Journal.16.vb; waits for: 'DocAlertNyJrLn' is not a member of 'RecordSettings'. (Also: the forms frmJrLinje, frmEpicrisis, HenvNy, frmExaminationRpt/FI/FiSv3, frm_rptEndo; RecordSettings.ShowDocLineSepWin; 032's EArchiveFunctions and ExaminationFormObject; the e-prescription helpers; members of this piece.)
     Private Sub InitNyJrLn(ByVal HovedKode As Short, ByVal TilleggsKode As Short, ByVal arrSurfaceIndex() As Integer, Optional ByVal bVelgFraBase As Boolean = False, Optional ByVal CodeY As Short = 0, Optional ByVal TreatmentGUID As Guid = Nothing, Optional ByRef checkIfToothOrSurfaceSelectedForMacro As Byte = 0, _
                      Optional ByVal NumberOfTreatments As Integer = 1, _
                      Optional ByVal refDate As Date? = Nothing)
@@ -8815,7 +8815,7 @@ Partial Public Class Journal
         End If
     End Sub
 
-    ' From Journal.16.vb; waits for: Too many arguments to 'Private Sub InitNyJrLn(HovedKode As Short, TilleggsKode As Short, [bVelgFraBase As Boolean = False], [CodeY As Short = 0], [TreatmentGUID As Guid = Nothing], [ByRef checkIfToothOrSurfaceSelectedForMacro As Byte = 0], [NumberOfTreatments As Integer = 1], [refDate As Date? = Nothing])'.
+    ' From Journal.16.vb; waits for: InitNyJrLn (in this piece; it waits for frmJrLinje and the rest its comment names).
     ''' <summary>
     ''' Builds a journal line for the marked teeth and surfaces and code HovedKode. It validates the
     ''' selection and recent documentation, and runs any dialog the code needs. The line is then
