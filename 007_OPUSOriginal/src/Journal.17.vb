@@ -101,19 +101,19 @@ Partial Public Class Journal
 
 
 
-    Private Sub StatusColorRed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StatusColorRed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusColorRed.Click
         SetColor(eColor.Red)
     End Sub
 
-    Private Sub StatusColorGreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StatusColorGreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusColorGreen.Click
         SetColor(eColor.Green)
     End Sub
 
-    Private Sub StatusColorBlue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StatusColorBlue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusColorBlue.Click
         SetColor(eColor.Blue)
     End Sub
 
-    Private Sub StatusColorNone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StatusColorNone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusColorNone.Click
         SetColor(eColor.None)
 
     End Sub

@@ -231,7 +231,7 @@ Partial Public Class Journal
 
 #Region "Ereseptrutiner - Norge"
 
-    Private Sub cmdEreceptNorwayStartPatient_Click(sender As Object, e As System.EventArgs)
+    Private Sub cmdEreceptNorwayStartPatient_Click(sender As Object, e As System.EventArgs) Handles cmdEreceptNorwayStartPatient.Click
 
         Dim globalInstance = OpusGlobal.Instance()
 
@@ -291,7 +291,7 @@ Partial Public Class Journal
 
 #Region "Signerings funksjoner"
 
-    Private Sub mnuSignatureHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuSignatureHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSignatureHistory.Click
         Dim journalID As Integer = objJr.rs.Fields("ID").Value
         Dim patientName As String = _opusGlobal.ActiveCustomer.DisplayedName()
 

@@ -55,7 +55,7 @@ Partial Public Class Journal
         GLBLong = 8
     End Sub
 
-    Private Sub mnuChgToSpecRefPrice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuChgToSpecRefPrice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChgToSpecRefPrice.Click
         GLBLong = 9
     End Sub
 

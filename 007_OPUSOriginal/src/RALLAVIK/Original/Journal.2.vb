@@ -30,25 +30,25 @@ Partial Public Class Journal
 #Region " Events "
 
 
-    Private Sub mnuHelfoKrediter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuHelfoKrediter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelfoKrediter.Click
         GLBLong = 152
     End Sub
-    Private Sub mnuStudentOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuStudentOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuStudentOK.Click
         GLBLong = 1
     End Sub
-    Private Sub mnuReject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuReject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuReject.Click
         GLBLong = 2
     End Sub
-    Private Sub mnuAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAccept.Click
         GLBLong = 3
     End Sub
-    Private Sub mnuAcceptAndActivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAcceptAndActivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAcceptAndActivate.Click
         GLBLong = 4
     End Sub
-    Private Sub mnuAcceptActivateSign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAcceptActivateSign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAcceptActivateSign.Click
         GLBLong = 5
     End Sub
-    Private Sub mnuStudentRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuStudentRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuStudentRemove.Click
         GLBLong = 6
     End Sub
     Private Function SjekkFakturaEDI(ByVal _FaktID As Long) As Boolean
@@ -77,7 +77,7 @@ Partial Public Class Journal
     End Function
 #End Region
 
-    Private Sub ByEconomiFilterButton_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ByEconomiFilterButton_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ByEconomiFilterButton.CheckStateChanged
         If ByEconomiFilterButton.Checked Then
             lFSum.Text = lFSum.Text & " *"
             toolTip.SetToolTip(lFSum, UpgradeSupport.LoadResString("frmJournal_tooltipByEconomi_Text"))
@@ -89,7 +89,7 @@ Partial Public Class Journal
     End Sub
 
 
-    Private Sub ByEmployeeFilterButton_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ByEmployeeFilterButton_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ByEmployeeFilterButton.CheckStateChanged
         If ByEmployeeFilterButton.Checked Then
             lFSum.Text = lFSum.Text & " *"
             toolTip.SetToolTip(lFSum, UpgradeSupport.LoadResString("frmJournal_tooltipByEmployee_Text"))
@@ -100,7 +100,7 @@ Partial Public Class Journal
 
     End Sub
     ' OldBehForm is declared in Journal.vb.
-    Private Sub cboBehForm_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboBehForm_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboBehForm.Enter
         If cboBehForm.SelectedIndex <> -1 Then
             OldBehForm = VB6.GetItemData(cboBehForm, cboBehForm.SelectedIndex)
         End If
@@ -108,7 +108,7 @@ Partial Public Class Journal
 
     ' UpdateBehForm is declared in Journal.vb.
 
-    Private Sub cboBehForm_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboBehForm_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboBehForm.SelectedIndexChanged
         If UpdateBehForm = False Then
             Try
                 If OldBehForm <> VB6.GetItemData(cboBehForm, cboBehForm.SelectedIndex) Then
@@ -215,7 +215,7 @@ Partial Public Class Journal
         FindWidthForDropDown(cboBehForm)
 
     End Sub
-    Private Sub txtSykdomslistepunkt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtSykdomslistepunkt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSykdomslistepunkt.LostFocus
         Try
             Dim objRs As Recordset = New Recordset
             objRs.Open("Select * From NoPatientActor Where ActorID=" & objPAS.ActorID, AdoCon, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
@@ -275,7 +275,7 @@ Partial Public Class Journal
 
 
 
-    Private Sub mnuHelfoApprec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuHelfoApprec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelfoApprec.Click
         GLBLong = 153
     End Sub
 
