@@ -48,7 +48,9 @@ namespace OPUS.UI.General
 		CurrencyField = General, CHAR = General, Constant = General, RTFText = General, Alphanummeric = General, FDecimal = General,
 		DEFAULT = General,
 		// BetAvt's amount boxes: a number field (the Number rule).
-		NumberT = Number
+		NumberT = Number,
+		// The names 007's frm_Tekniker designer pieces pass; likewise General.
+		TextWithoutNumber = General, FTcur = General
 	}
 
 	/// <summary>

@@ -36,7 +36,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetOpenCfgJrWksForm();
         System.Windows.Forms.Form GetCfgTrRefForm();
         System.Windows.Forms.Form GetDentalRecordStatForm(bool isStartedFromElderix = false);
-        System.Windows.Forms.Form OpenDentalRecord(System.Drawing.Size mdiParentClientSize);
         void DeleteRowFromRecord();
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);

@@ -69,7 +69,7 @@ namespace OPUS.Data.Main
         TPFK = 58,
         PersonActor = 59,
         FK65ActorID = 60,
-        // 007's Service asks CheckIfActorIsSelected for the selected patient under this short name: the customer.
-        cust = Customer
+        // The name 007's Service/Journal pass to CheckIfActorIsSelected for the active customer, a patient (new member).
+        cust = Patient
     }
 }
