@@ -1,4 +1,4 @@
-// Written from its callers (Facade.Economy.InvoiceExport in 017's GeneralAutoReader and 022's
+// Written from its callers (Facade.Economy.InvoiceExport in 017's GeneralAutoReader, 022's SveaFinansController and
 // GeneralAutoReadingController): the remit-file queue of the invoice export, over InvoiceAccessor.
 using System.Data;
 using System.Data.SqlClient;
@@ -25,6 +25,14 @@ namespace OPUS.BusinessLogic.Controllers
         public void SetRemitFileStatus(RemitFile remitFile)
         {
             _accessor.UpdateRemitFileStatus(remitFile.Id, remitFile.Status, remitFile.StatusDescription);
+        }
+
+        /// <summary>
+        /// The file format of the export batch that holds the invoice (SveaFinansController.IsInvoiceExportedToSvea).
+        /// </summary>
+        public string GetExportetBatchFileFormat(int invoiceId)
+        {
+            return _accessor.GetExportetBatchFileFormat(invoiceId);
         }
     }
 }

@@ -14,7 +14,6 @@ using System.Threading;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.DA;
 using OPUS.BusinessLogic.EventArg;
-using OPUS.BusinessLogic.Facade.Economy;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.Data.Main;
 using Resources = OPUS.BusinessLogic.Properties.Resources;
@@ -1278,7 +1277,7 @@ SELECT CASE WHEN EXISTS(
         public bool IsInvoiceExportedToSvea(int invoiceId)
         {
             // The stored batch format is compared to the enum name, ignoring case.
-            string exportedFormatString = (InvoiceExport.GetExportetBatchFileFormat(invoiceId).ToLower());
+            string exportedFormatString = (Facade.Economy.InvoiceExport.GetExportetBatchFileFormat(invoiceId).ToLower());
             return exportedFormatString == Enums.ExportFormatEnum.SveaFinans.ToString().ToLower();
         }
 

@@ -1,0 +1,28 @@
+// Written from its callers (022's SveaFinansController, 007's Journal EHF-reference change): invoice updates over
+// InvoiceAccessor.
+using System;
+using OPUS.BusinessLogic.DA.ADO;
+
+namespace OPUS.BusinessLogic.Controllers
+{
+    public class InvoiceController
+    {
+        private readonly InvoiceAccessor _accessor = new InvoiceAccessor();
+
+        /// <summary>
+        /// Stores a new due date on the invoice.
+        /// </summary>
+        public void UpdateDueDate(int invoiceID, DateTime dueDate)
+        {
+            _accessor.UpdateDueDate(invoiceID, dueDate);
+        }
+
+        /// <summary>
+        /// Stores a new EHF reference on the invoice.
+        /// </summary>
+        public void UpdateEHFReference(int invoiceID, string ehfReference)
+        {
+            _accessor.UpdateEHFReference(invoiceID, ehfReference);
+        }
+    }
+}
