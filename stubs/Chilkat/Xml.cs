@@ -89,6 +89,39 @@ namespace Chilkat
             return child == null ? null : new Xml(child, _encoding);
         }
 
+        /// <summary>Moves the node that tree stands on (with its subtree) under the current node.</summary>
+        public bool AddChildTree(Xml tree)
+        {
+            Node node = tree._node;
+            if (node.Parent != null)
+                node.Parent.Children.Remove(node);
+            node.Parent = _node;
+            _node.Children.Add(node);
+            return true;
+        }
+
+        public int NumChildrenHavingTag(string tag)
+        {
+            int count = 0;
+            foreach (Node child in _node.Children)
+            {
+                if (child.Tag == tag)
+                    count++;
+            }
+            return count;
+        }
+
+        /// <summary>The index-th (0-based) child with the tag, or null.</summary>
+        public Xml GetNthChildWithTag(string tag, int index)
+        {
+            foreach (Node child in _node.Children)
+            {
+                if (child.Tag == tag && index-- == 0)
+                    return new Xml(child, _encoding);
+            }
+            return null;
+        }
+
         public string GetChildContent(string tag)
         {
             Node child = FindChild(tag);
