@@ -51,6 +51,8 @@ namespace OPUS.Main
         Clinic = 4,
         OPUS = 5,
         Provider = 6,
+        // SjukraService (Icelandic TLK) reads its settings under this scope; the first commit gives it no number: new.
+        dentaltreatments = 7,
     }
 
     /// <summary>
