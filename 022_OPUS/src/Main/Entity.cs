@@ -700,6 +700,8 @@ namespace OPUS.Main
         SRE = 680,
         KasseDagbok = 681,
         ECONLICENSE = 682,
-        ECONLICENSEORGANISATION = 683
+        ECONLICENSEORGANISATION = 683,
+        // 032's frmSearchSettings ties its OK/Cancel buttons to no entity under this name.
+        Nothing = None
     }
 }

@@ -204,7 +204,10 @@ namespace OPUS.Main
         // Edition versions that 049's Application.Utg1 tells apart (V1 gives edition 1/5, V2 edition 2/6); no value
         // in the first commit: new.
         V1 = 10,
-        V2 = 11
+        V2 = 11,
+        // 032's frmSearch shows the clinic and district columns only in ODP (the public-sector install, whose patients
+        // belong to clinics and districts): PublicSector under another name.
+        ODP = PublicSector
     }
 
     [Serializable]
@@ -224,7 +227,9 @@ namespace OPUS.Main
         ConnectOpus = 128,
         Practica = 32,
         // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
-        OrdinationDoctor = 64
+        OrdinationDoctor = 64,
+        // 032's frmSearch gives the dentist caption the doctor wording in this minor type; stands nowhere: new bit.
+        Dentist = 256
     }
 
     [Serializable]
@@ -362,7 +367,15 @@ namespace OPUS.Main
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
         Update = Modify,
         // 007's UpgradeSupport asks for the write right under its Norwegian name.
-        SKRIVE = WRITE
+        SKRIVE = WRITE,
+        // 032's frmSearch reads the patient scopes under these names (009's OpusGlobal asks All/District/Own of the
+        // same patient rights: all patients, the user's district, the user's own business); frmSearchSettings' buttons
+        // ask ReadOnly (the Read right); a new patient's registration asks Register (the Create right).
+        ReadAll = All,
+        ReadDistrict = District,
+        ReadBusiness = Own,
+        ReadOnly = Read,
+        Register = Create
     }
 
     [Serializable]
