@@ -4853,5 +4853,41 @@ namespace OPUS.Global
         }
 
         #endregion
+
+        // Written from 032's callers (SearchSettingsUI, frmRecordTextToolBox): the setting groups and codes of the search
+        // settings and the record-text toolbox, as 070's OpusDBPredef seeds them (group 2000 codes 1-4: search cursor,
+        // advanced search, century, include deactivated; group 4200 codes 3-4: four rows for surface treatments, VAT in
+        // record texts) and the values frmSearch reads (cursor 0/1/2: number, last name, SSN; century 0-3: 19, 20,
+        // typed, worked out).
+        public enum PanelIDs : short
+        {
+            frmSearchSettings = 2000,
+            frmClientMain = 4200
+        }
+
+        public enum SettingIDs : byte
+        {
+            SearchSettingsCursor = 1,
+            SearchSettingsAdvanced = 2,
+            SearchSettingsFill = 3,
+            SearchSettingsIncludeDeactivated = 4,
+            DisableFourRowsText = 3,
+            RecordTxtToolBox_ShowWAT = 4
+        }
+
+        public enum SearchSettingsCursorItem : byte
+        {
+            PatientNumber = 0,
+            LastName = 1,
+            Birthdate = 2
+        }
+
+        public enum SearchSettingsFillItem : byte
+        {
+            Use19 = 0,
+            Use20 = 1,
+            UseEmpty = 2,
+            UseAutomatic = 3
+        }
     }
 }
