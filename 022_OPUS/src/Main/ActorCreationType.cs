@@ -8,6 +8,11 @@ namespace OPUS.Main
         Imported = 2,
         // 007's clsAnnouncement gives patients it creates from a notice UserDefined; 022's
         // AnnouncementFetcher, which does the same job, sets CreationType 3.
-        UserDefined = 3
+        UserDefined = 3,
+        // 032's actor cards: an actor made on a card (MainActorBaseUI) and a guardian made on the guardian card
+        // (GuardianUI); 070's Inserthome procedure fixes 5 for household rows. The first commit gives these no
+        // value: new.
+        OPUSactor = 1,
+        GuardianUI = 4
     }
 }

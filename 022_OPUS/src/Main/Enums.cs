@@ -154,7 +154,13 @@ namespace OPUS.Main
         // (language code 4 in UpgradeSupport.OpusLang) has no value in the first commit: new bit.
         Sverige = Sweden,
         opCOUNTRY_DK = Denmark,
-        Holland = 0x2000000
+        Holland = 0x2000000,
+        // 032's frmChangeLanguage lists every language but these two: no country and all countries (the top of the
+        // list). NorwayWithLSF (032's frmCustomer shows the SF number in the HPR box there) has no value in the first
+        // commit: new bit.
+        Unknown = None,
+        Max = General,
+        NorwayWithLSF = 0x4000000
     }
 
     [Serializable]
@@ -207,7 +213,11 @@ namespace OPUS.Main
         V2 = 11,
         // 032's frmSearch shows the clinic and district columns only in ODP (the public-sector install, whose patients
         // belong to clinics and districts): PublicSector under another name.
-        ODP = PublicSector
+        ODP = PublicSector,
+        // 032's MainActorBaseUI shows OPplicare's patients by age group, and frmPatientSettings names the age-group
+        // option for TannhelseSky: one type under two names; no value in the first commit: new.
+        OPplicare = 12,
+        TannhelseSky = OPplicare
     }
 
     [Serializable]
