@@ -97,6 +97,18 @@ namespace OPUS.UI.General
 			return FieldType.General; 
 		}
 
+		// Called as plain methods by 032's designer code (frmChangeProvider); ErrorProvider has them only as
+		// ISupportInitialize members.
+		public void BeginInit()
+		{
+			((ISupportInitialize)this).BeginInit();
+		}
+
+		public void EndInit()
+		{
+			((ISupportInitialize)this).EndInit();
+		}
+
 		public void SetFieldType(Control acontrol, FieldType type)
 		{ 
 			if (fieldTypeHT.Contains(acontrol))
