@@ -162,7 +162,7 @@ namespace OPUS.UI.Main
             MainActor p = (MainActor)patientHandler.Data;
 
             // The adult threshold depends on the application's configured country.
-            return p.BirthDate.IsAdult(OpusGlobal.Instance().App.Country);
+            return OPUS.General.Functions.IsAdult(p.BirthDate, OpusGlobal.Instance().App.Country);
         }
 
         /// <summary>
