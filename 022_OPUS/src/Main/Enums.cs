@@ -385,7 +385,9 @@ namespace OPUS.Main
         ReadDistrict = District,
         ReadBusiness = Own,
         ReadOnly = Read,
-        Register = Create
+        Register = Create,
+        // 032's frmBusiness asks Add of its add buttons: the right to create.
+        Add = Create
     }
 
     [Serializable]
