@@ -1,6 +1,5 @@
 using System;
 using System.Windows.Forms;
-using Opus.Core;
 using OPUS.UI.General;
 using System.ServiceModel;
 using OPUS.Global;

@@ -3,9 +3,6 @@ using System.Drawing;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.UI.General;
-using OPUS.PayTerminals.BusinessLogic;
-using OPUS.PayTerminals.General;
-using OPUS.PayTerminals.General.Types;
 
 namespace OPUS.UI.Main
 {
