@@ -702,6 +702,10 @@ namespace OPUS.Main
         ECONLICENSE = 682,
         ECONLICENSEORGANISATION = 683,
         // 032's frmSearchSettings ties its OK/Cancel buttons to no entity under this name.
-        Nothing = None
+        Nothing = None,
+        // 032's frmEnterprise ties its New/Save/Delete buttons to Service and the payment-reject box and date to KEP;
+        // neither the first commit's seed nor 070's upgrade steps register them: new.
+        Service = 700,
+        KEP = 701
     }
 }

@@ -239,7 +239,10 @@ namespace OPUS.Main
         // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
         OrdinationDoctor = 64,
         // 032's frmSearch gives the dentist caption the doctor wording in this minor type; stands nowhere: new bit.
-        Dentist = 256
+        Dentist = 256,
+        // 032's frmEmployeeArchive shows the university elements (year column, add button) in SEAM_HIU: the
+        // University type under another name.
+        SEAM_HIU = University
     }
 
     [Serializable]
@@ -387,7 +390,11 @@ namespace OPUS.Main
         ReadOnly = Read,
         Register = Create,
         // 032's frmBusiness asks Add of its add buttons: the right to create.
-        Add = Create
+        Add = Create,
+        // 032's ctrlOffice leaves its buttons without a right under Undefined (NotSet); frmEnterprise asks HasAccess,
+        // the right to access.
+        Undefined = NotSet,
+        HasAccess = Permission_to_access
     }
 
     [Serializable]
