@@ -9,7 +9,7 @@ using OPUS.UI.General;
 
 namespace OPUS.UI.Main
 {
-	public class ctrlOfficeBase : ctrlBase
+	public partial class ctrlOfficeBase : ctrlBase
 	{
 		#region Class variables
 		protected BindingManagerBase _bindingManager = null;

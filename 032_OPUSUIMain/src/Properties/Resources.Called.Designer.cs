@@ -1611,5 +1611,65 @@ namespace OPUS.UI.Main.Properties {
                 return ResourceManager.GetString("frmPRIVILIXImportSettings_optAll", resourceCulture);
             }
         }
+        public static string ctrlComputer_Activate {
+            get {
+                return ResourceManager.GetString("ctrlComputer_Activate", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_Activate_ToolTip {
+            get {
+                return ResourceManager.GetString("ctrlComputer_Activate_ToolTip", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_ClearAllSettings {
+            get {
+                return ResourceManager.GetString("ctrlComputer_ClearAllSettings", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_ClearAllSettings_ToolTip {
+            get {
+                return ResourceManager.GetString("ctrlComputer_ClearAllSettings_ToolTip", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_Delete_ToolTip {
+            get {
+                return ResourceManager.GetString("ctrlComputer_Delete_ToolTip", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_InactivateAndClearSettings {
+            get {
+                return ResourceManager.GetString("ctrlComputer_InactivateAndClearSettings", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_NotUniqueAliasName {
+            get {
+                return ResourceManager.GetString("ctrlComputer_NotUniqueAliasName", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_NotUniqueComputerName {
+            get {
+                return ResourceManager.GetString("ctrlComputer_NotUniqueComputerName", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_NotValidEmptyAliasName {
+            get {
+                return ResourceManager.GetString("ctrlComputer_NotValidEmptyAliasName", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_NotValidEmptyComputerName {
+            get {
+                return ResourceManager.GetString("ctrlComputer_NotValidEmptyComputerName", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_OkToInactivateOrClearSettings {
+            get {
+                return ResourceManager.GetString("ctrlComputer_OkToInactivateOrClearSettings", resourceCulture);
+            }
+        }
+        public static string ctrlComputer_lblAliasName_Text {
+            get {
+                return ResourceManager.GetString("ctrlComputer_lblAliasName_Text", resourceCulture);
+            }
+        }
     }
 }
