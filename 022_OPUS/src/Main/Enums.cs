@@ -394,7 +394,9 @@ namespace OPUS.Main
         // 032's ctrlOffice leaves its buttons without a right under Undefined (NotSet); frmEnterprise asks HasAccess,
         // the right to access.
         Undefined = NotSet,
-        HasAccess = Permission_to_access
+        HasAccess = Permission_to_access,
+        // 032's frmUserGroup ties its Permissions button to Select: the right to read.
+        Select = Read
     }
 
     [Serializable]

@@ -60,6 +60,17 @@ namespace OPUS.Data.Main
                 Rows.Add(row);
             }
 
+            // 032's frmUserGroup adds a new group by its name and reads the new row's UserGroupGUID at once (the
+            // modifier inserts it as @UserGroupGUID): the row gets a new GUID.
+            public UserGroupRow AddUserGroupRow(string UserGroupName)
+            {
+                UserGroupRow row = NewUserGroupRow();
+                row["UserGroupGUID"] = Guid.NewGuid();
+                row["UserGroupName"] = UserGroupName;
+                Rows.Add(row);
+                return row;
+            }
+
             protected override DataTable CreateInstance()
             {
                 return new UserGroupDataTable();
