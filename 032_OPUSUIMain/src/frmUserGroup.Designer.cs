@@ -146,7 +146,6 @@ namespace OPUS.UI.Main
             this.cmdRestoreDefaultUserGroups.TabIndex = 6;
             this.cmdRestoreDefaultUserGroups.Text = "Restore default usergroups";
             this.cmdRestoreDefaultUserGroups.UseVisualStyleBackColor = false;
-            this.cmdRestoreDefaultUserGroups.Click += new System.EventHandler(this.cmdRestoreDefaultUserGroups_Click);
             // 
             // cmdUndo
             // 
