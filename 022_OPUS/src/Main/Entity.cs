@@ -706,6 +706,9 @@ namespace OPUS.Main
         // 032's frmEnterprise ties its New/Save/Delete buttons to Service and the payment-reject box and date to KEP;
         // neither the first commit's seed nor 070's upgrade steps register them: new.
         Service = 700,
-        KEP = 701
+        KEP = 701,
+        // 032's frmPriceList ties New/Save/Delete to _109_pricelist: the price-list entity (070 registers
+        // Application_Pricelist, "strPricelist", with read/write rights) under another name.
+        _109_pricelist = Application_Pricelist
     }
 }

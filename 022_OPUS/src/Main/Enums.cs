@@ -396,7 +396,9 @@ namespace OPUS.Main
         Undefined = NotSet,
         HasAccess = Permission_to_access,
         // 032's frmUserGroup ties its Permissions button to Select: the right to read.
-        Select = Read
+        Select = Read,
+        // 032's frmPriceGroup asks Full: full control.
+        Full = FullControl
     }
 
     [Serializable]
