@@ -352,7 +352,6 @@ namespace OPUS.UI.Main {
       this.cmdPrices.TabIndex = 29;
       this.cmdPrices.Text = "Edit prices";
       this.cmdPrices.UseVisualStyleBackColor = false;
-      this.cmdPrices.Click += new System.EventHandler(this.cmdPrices_Click);
       // 
       // cmdPriceGroups
       // 

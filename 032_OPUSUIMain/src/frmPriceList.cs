@@ -9,6 +9,7 @@ namespace OPUS.UI.Main {
   using OPUS.UI.General;
   using Infragistics.Win.UltraWinGrid;
   using Infragistics.Win;
+  using ColumnStyle = Infragistics.Win.UltraWinGrid.ColumnStyle;
 
   /// <summary>
   /// Form for maintaining price lists and their prices.
@@ -496,11 +497,6 @@ namespace OPUS.UI.Main {
       f.ShowDialog(this);
     }
 
-    private void cmdPrices_Click(object sender, EventArgs e) {
-      // Opens the price editor without any preset record (Guid.Empty).
-      frmPrices f = new frmPrices(false, System.Guid.Empty);
-      f.ShowDialog();
-    }
     #endregion
     #endregion Misc methods
 
