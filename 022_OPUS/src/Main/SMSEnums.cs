@@ -7,7 +7,13 @@ namespace OPUS.Main
     {
         WantsSMS = 0,
         Mobile = 1,
-        NoSMS = 2
+        NoSMS = 2,
+        // 032's SMS.cs (reminders for moved bookings): the patient's own SMS setting is WantsSMS (the fetcher keeps only
+        // patients with SMS = 1); a valid mobile number alone is Mobile. Overriding the patient's setting by the dropped
+        // booking's SMS stands nowhere: new.
+        ReminderSMSHandlingUseObservationSettingOnPatient = WantsSMS,
+        NoReminderSMSHandling = Mobile,
+        ReminderSMSHandlingOverrideObservationSettingOnPatient = 3
     }
 
     [Serializable]
@@ -67,7 +73,11 @@ namespace OPUS.Main
     public enum SMS_SendWhen
     {
         Directly = 0,
-        DayBefore = 1
+        DayBefore = 1,
+        // 032's SMS.cs names the two sending times Immediately and XHourBeforeStart (the set number of hours before
+        // the start).
+        Immediately = Directly,
+        XHourBeforeStart = DayBefore
     }
 
     [Serializable]
@@ -84,7 +94,10 @@ namespace OPUS.Main
     {
         Inactive = 0,
         Active = 1,
-        Off = Inactive
+        Off = Inactive,
+        // 032's SMS.TestSMS: SMS possible (Enabled) or not (Blocked).
+        Enabled = Active,
+        Blocked = Inactive
     }
 
     /// <summary>
@@ -121,7 +134,16 @@ namespace OPUS.Main
         RescheduledAndScheduled = 129,
         RescheduledAndSent = 130,
         RescheduledAndAnswered = 132,
-        ErrorInProcess = 256
+        ErrorInProcess = 256,
+        // The names 032's SMS.cs reads: a cancel or a new time before sending, after sending and after the reply.
+        NotSet = NoStatus,
+        SentError = SendError,
+        CancelledBeforeSent = CancelledAndScheduled,
+        CancelledAfterSent = CancelledAndSent,
+        CancelledAfterReplied = CancelledAndAnswered,
+        RescheduledBeforeSent = RescheduledAndScheduled,
+        RescheduledAfterSent = RescheduledAndSent,
+        RescheduledAfterReplied = RescheduledAndAnswered
     }
 
     /// <summary>
@@ -143,7 +165,12 @@ namespace OPUS.Main
         SalesOffer = 12,
         PaymentInfo = 13,
         MarketingInformation = 14,
-        MultipleAppointmentsReminder = 15
+        MultipleAppointmentsReminder = 15,
+        // The names 032's SMS.cs reads for the same message types.
+        GeneralMessage = General,
+        PostBooking = POST_Booking,
+        RecallCardSMS = Recall,
+        CancellationConfirmationSMS = CancellationConfirmation
     }
 
     [Serializable]

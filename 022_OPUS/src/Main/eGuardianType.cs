@@ -9,6 +9,9 @@ namespace OPUS.Main
     public enum eGuardianType
     {
         One = 1,
-        Two = 2
+        Two = 2,
+        // 032's SMS.cs: the first and the second guardian.
+        IsPrimaryGuardian = One,
+        IsSecondaryGuardian = Two
     }
 }

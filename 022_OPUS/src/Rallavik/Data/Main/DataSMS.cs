@@ -127,6 +127,13 @@ namespace OPUS.Data.Main
             set { _validRallavikSMS = value; }
         }
 
+        // The same flag under the name 032's SMS and 055's frmBooking use.
+        public bool ValidOpusSMS
+        {
+            get { return _validRallavikSMS; }
+            set { _validRallavikSMS = value; }
+        }
+
         public string SMSReceivedText
         {
             get { return _smsReceivedText; }
