@@ -357,7 +357,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frmChangeLanguage' could not be found
+        // waits for: The name 'UpdateTranslations' does not exist in the current context (frmChangeLanguage builds in 032)
         /// <summary>
         /// The chosen culture is passed by ref and replaced by the dialog. The setting is saved
         /// only when it differs from the stored one, so the choice persists across restarts. The
@@ -581,17 +581,6 @@ namespace OPUS.Main
                         OpenCustomerFormByID(objGlobal.ActiveCustomer.ActorID, objGlobal.ActiveCustomer.ActorType, true, true, -1, -1);
                     }
                 }
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'frmEmailSettings' could not be found
-        private void mnuEmailSettings_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            try {
-                frmEmailSettings frmEmail = new frmEmailSettings(_objGlobal.ActiveBusiness.ActorID);
-                frmEmail.ShowDialog(this);
             } catch (Exception ex) {
                 HandleError(ex);
             }

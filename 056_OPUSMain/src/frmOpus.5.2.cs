@@ -514,5 +514,14 @@ namespace OPUS.Main
             OpenArrivalRegister(sender, e, 1);
         }
 
+        private void mnuEmailSettings_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            try {
+                frmEmailSettings frmEmail = new frmEmailSettings(_objGlobal.ActiveBusiness.ActorID);
+                frmEmail.ShowDialog(this);
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
     }
 }
