@@ -11,6 +11,7 @@ namespace OPUS.Data.Main
         {
             DataSetName = "PermissionDS";
             Tables.Add(new PermissionDataTable());
+            InitEntityTables();
         }
 
         public PermissionDataTable Permission
