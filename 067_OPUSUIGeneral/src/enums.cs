@@ -153,7 +153,10 @@ namespace OPUS.UI.General
         // Print types that 007 passes (modCAT's 80 mm receipt printer, Service's Drabevik print); no value in the
         // first commit: new, following NameLabel.
         ThermalKvitteringsskriver80mm,
-        PRINTTYPE_DRABEVIK
+        PRINTTYPE_DRABEVIK,
+        // 032's frmUserGroupPermission prints the group's rights (rptGroupPermissions) with this type; no value in the
+        // first commit: new.
+        UserGroupPermissions
 	}
 
 	/// <summary>
