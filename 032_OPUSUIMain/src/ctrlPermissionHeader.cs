@@ -8,7 +8,6 @@ namespace OPUS.UI.Main
     using OPUS.UI;
     using General;
     using OPUS.BusinessLogic;
-    using OPUS.BusinessLogic.ComboBoxManagers;
 
     #endregion
 
