@@ -709,6 +709,8 @@ namespace OPUS.Main
         KEP = 701,
         // 032's frmPriceList ties New/Save/Delete to _109_pricelist: the price-list entity (070 registers
         // Application_Pricelist, "strPricelist", with read/write rights) under another name.
-        _109_pricelist = Application_Pricelist
+        _109_pricelist = Application_Pricelist,
+        // 032's frmEvents ties its OK/Cancel buttons to Common; the first commit registers no such entity: new.
+        Common = 702
     }
 }

@@ -398,7 +398,9 @@ namespace OPUS.Main
         // 032's frmUserGroup ties its Permissions button to Select: the right to read.
         Select = Read,
         // 032's frmPriceGroup asks Full: full control.
-        Full = FullControl
+        Full = FullControl,
+        // 032's frmEmailSettings asks AddEdit of its save button and boxes: adding and editing, the WRITE right.
+        AddEdit = WRITE
     }
 
     [Serializable]
