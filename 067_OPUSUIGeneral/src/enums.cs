@@ -156,7 +156,9 @@ namespace OPUS.UI.General
         PRINTTYPE_DRABEVIK,
         // 032's frmUserGroupPermission prints the group's rights (rptGroupPermissions) with this type; no value in the
         // first commit: new.
-        UserGroupPermissions
+        UserGroupPermissions,
+        // 032's frmPrintMergeReport prints the merge report with no print type of its own; stands nowhere: new.
+        None
 	}
 
 	/// <summary>
