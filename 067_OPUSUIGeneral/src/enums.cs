@@ -158,7 +158,9 @@ namespace OPUS.UI.General
         // first commit: new.
         UserGroupPermissions,
         // 032's frmPrintMergeReport prints the merge report with no print type of its own; stands nowhere: new.
-        None
+        None,
+        // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
+        PrintOrPreview = PrintPreview
 	}
 
 	/// <summary>
