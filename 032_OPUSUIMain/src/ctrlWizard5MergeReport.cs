@@ -169,9 +169,9 @@ namespace OPUS.UI.Main
                 .ToList();
 
             DataSet reportData = MergeHelpers.BuildMergeReportDataSet(
-                mergeDetailSets,
+                mergeDetailSets);
+            rptMergePatients report = new rptMergePatients(reportData,
                 DateTime.Now.ToString("G"));
-            rptMergePatients report = new rptMergePatients(reportData);
 
             PrintUI.PrintReport(report, PrintType.PrintOrPreview);
         }
@@ -182,8 +182,8 @@ namespace OPUS.UI.Main
             labelReport.Text = GeneralResources.frmMergePatientsWizard_MergeReportLabel;
             btnDownloadReport.Text = GeneralResources.frmMergePatientsWizard_DownloadReport;
             string helpTooltipText = GeneralResources.frmMergePatientsWizard_MergeReportTooltip;
-            ToolTip.SetToolTip(labelReport, helpTooltipText);
-            ToolTip.SetToolTip(imageHelp, helpTooltipText);
+            toolTip.SetToolTip(labelReport, helpTooltipText);
+            toolTip.SetToolTip(imageHelp, helpTooltipText);
         }
 
         protected override void OnVisibleChanged(EventArgs e)
