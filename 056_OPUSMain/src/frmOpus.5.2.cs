@@ -519,5 +519,14 @@ namespace OPUS.Main
             OpenOpusEconomy(false);
         }
 
+        private void mnuEmailSettings_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            try {
+                frmEmailSettings frmEmail = new frmEmailSettings(_objGlobal.ActiveBusiness.ActorID);
+                frmEmail.ShowDialog(this);
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -160,7 +160,14 @@ namespace OPUS.UI.General
         // Print types that 007 passes (modCAT's 80 mm receipt printer, Service's Drabevik print); no value in the
         // first commit: new, following NameLabel.
         ThermalKvitteringsskriver80mm,
-        PRINTTYPE_DRABEVIK
+        PRINTTYPE_DRABEVIK,
+        // 032's frmUserGroupPermission prints the group's rights (rptGroupPermissions) with this type; no value in the
+        // first commit: new.
+        UserGroupPermissions,
+        // 032's frmPrintMergeReport prints the merge report with no print type of its own; stands nowhere: new.
+        None,
+        // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
+        PrintOrPreview = PrintPreview
 	}
 
 	/// <summary>

@@ -725,6 +725,17 @@ namespace OPUS.Main
         SRE = 680,
         KasseDagbok = 681,
         ECONLICENSE = 682,
-        ECONLICENSEORGANISATION = 683
+        ECONLICENSEORGANISATION = 683,
+        // 032's frmSearchSettings ties its OK/Cancel buttons to no entity under this name.
+        Nothing = None,
+        // 032's frmEnterprise ties its New/Save/Delete buttons to Service and the payment-reject box and date to KEP;
+        // neither the first commit's seed nor 070's upgrade steps register them: new.
+        Service = 700,
+        KEP = 701,
+        // 032's frmPriceList ties New/Save/Delete to _109_pricelist: the price-list entity (070 registers
+        // Application_Pricelist, "strPricelist", with read/write rights) under another name.
+        _109_pricelist = Application_Pricelist,
+        // 032's frmEvents ties its OK/Cancel buttons to Common; the first commit registers no such entity: new.
+        Common = 702
     }
 }

@@ -167,7 +167,13 @@ namespace OPUS.Main
         Estonia = 0x4000000,
         Germany = 0x8000000,
         BosniaAndHerzegovina = 0x10000000,
-        Wuestenrot = 0x20000000
+        Wuestenrot = 0x20000000,
+        // 032's frmChangeLanguage lists every language but these two: no country and all countries (the top of the
+        // list). NorwayWithLSF (032's frmCustomer shows the SF number in the HPR box there) has no value in the first
+        // commit: new bit.
+        Unknown = None,
+        Max = General,
+        NorwayWithLSF = 0x40000000
     }
 
     [Serializable]
@@ -217,7 +223,14 @@ namespace OPUS.Main
         // Edition versions that 049's Application.Utg1 tells apart (V1 gives edition 1/5, V2 edition 2/6); no value
         // in the first commit: new.
         V1 = 10,
-        V2 = 11
+        V2 = 11,
+        // 032's frmSearch shows the clinic and district columns only in ODP (the public-sector install, whose patients
+        // belong to clinics and districts): PublicSector under another name.
+        ODP = PublicSector,
+        // 032's MainActorBaseUI shows OPplicare's patients by age group, and frmPatientSettings names the age-group
+        // option for TannhelseSky: one type under two names; no value in the first commit: new.
+        OPplicare = 12,
+        TannhelseSky = OPplicare
     }
 
     [Serializable]
@@ -249,7 +262,12 @@ namespace OPUS.Main
         Kredittinformasjon = 256,
         RomeService = 512,
         CareSystemAdmin = 1024,
-        Tandlakarnas = 2048
+        Tandlakarnas = 2048,
+        // 032's frmSearch gives the dentist caption the doctor wording in this minor type; stands nowhere: new bit.
+        Dentist = 4096,
+        // 032's frmEmployeeArchive shows the university elements (year column, add button) in SEAM_HIU: the
+        // University type under another name.
+        SEAM_HIU = University
     }
 
     [Serializable]
@@ -411,7 +429,27 @@ namespace OPUS.Main
         SKRIVE = WRITE,
         // Read by 006's DeviationStatisticsViewModel (exporting deviations): every bit of the short is taken, so the
         // right to run the export is the execute-type right, Yes (as Execute).
-        Export = Yes
+        Export = Yes,
+        // 032's frmSearch reads the patient scopes under these names (009's OpusGlobal asks All/District/Own of the
+        // same patient rights: all patients, the user's district, the user's own business); frmSearchSettings' buttons
+        // ask ReadOnly (the Read right); a new patient's registration asks Register (the Create right).
+        ReadAll = All,
+        ReadDistrict = District,
+        ReadBusiness = Own,
+        ReadOnly = Read,
+        Register = Create,
+        // 032's frmBusiness asks Add of its add buttons: the right to create.
+        Add = Create,
+        // 032's ctrlOffice leaves its buttons without a right under Undefined (NotSet); frmEnterprise asks HasAccess,
+        // the right to access.
+        Undefined = NotSet,
+        HasAccess = Permission_to_access,
+        // 032's frmUserGroup ties its Permissions button to Select: the right to read.
+        Select = Read,
+        // 032's frmPriceGroup asks Full: full control.
+        Full = FullControl,
+        // 032's frmEmailSettings asks AddEdit of its save button and boxes: adding and editing, the WRITE right.
+        AddEdit = WRITE
     }
 
     [Serializable]
