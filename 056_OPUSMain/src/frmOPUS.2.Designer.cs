@@ -625,6 +625,7 @@ namespace OPUS.Main
             this.mnuInvoicePayment.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.B | System.Windows.Forms.Keys.Control)));
             this.mnuInvoicePayment.Size = new System.Drawing.Size(248, 22);
             this.mnuInvoicePayment.Text = "Pay&ment";
+            this.mnuInvoicePayment.Click += new System.EventHandler(this.mnuInvoicePayment_Click_1);
             // menuAutomaticEntryOfPayments
             this.menuAutomaticEntryOfPayments.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuReadFile,
@@ -841,6 +842,7 @@ namespace OPUS.Main
             this.mnuPrescription.Name = "mnuPrescription";
             this.mnuPrescription.Size = new System.Drawing.Size(215, 22);
             this.mnuPrescription.Text = "Prescription";
+            this.mnuPrescription.Click += new System.EventHandler(this.mnuPrescription_Click);
             // mnuE_prescription
             this.mnuE_prescription.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuCreateEprescription,

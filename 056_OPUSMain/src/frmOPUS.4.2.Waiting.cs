@@ -33,13 +33,6 @@ namespace OPUS.Main
             OpenSetupWorkstationDigitalImaging();
         }
 
-        // waits for: The name 'OpenInvoicePayment' does not exist in the current context
-        private void mnuInvoicePayment_Click(object sender, EventArgs e)
-        {
-            // Empty strings and null open invoicing without a preselected invoice.
-            OpenInvoicePayment("", null, "");
-        }
-
         // waits for: The name 'OpenPaymentSurvey' does not exist in the current context
         private void mnuPaymentSurvey_Click(object sender, EventArgs e)
         {
@@ -501,19 +494,6 @@ namespace OPUS.Main
             try
             {
                 OpenScheduler(eSchedulerView.TreatmentSheet, false);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
-        // waits for: The name 'OpenInvoicePayment' does not exist in the current context
-        private void mnuInvoicePayment_Click_1(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenInvoicePayment("", null, "");
             }
             catch (Exception exc)
             {

@@ -95,6 +95,11 @@ namespace OPUS.Main
         #region Invoicing and payment
 
         #region mnuInvoicePayment_Click
+        private void mnuInvoicePayment_Click(object sender, EventArgs e)
+        {
+            // Empty strings and null open invoicing without a preselected invoice.
+            OpenInvoicePayment("", null, "");
+        }
 
 
         #endregion
@@ -361,6 +366,17 @@ namespace OPUS.Main
         #region mnuAppointmentBook1_Click
         #endregion
         #region mnuInvoicePayment_Click_1
+        private void mnuInvoicePayment_Click_1(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenInvoicePayment("", null, "");
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
         #endregion
         #region mnuPlannedTreatmentInvoicing_Click
         #endregion

@@ -41,8 +41,6 @@ namespace OPUS.Main
             this.mnuCompletedTreatmentInvoicing.Click += new System.EventHandler(this._cmdInvoice_Click);
             // line 632
             this.mnuPlannedTreatmentInvoicing.Click += new System.EventHandler(this.mnuPlannedTreatmentInvoicing_Click);
-            // line 643
-            this.mnuInvoicePayment.Click += new System.EventHandler(this.mnuInvoicePayment_Click_1);
             // line 657
             this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
             // line 662
@@ -103,8 +101,6 @@ namespace OPUS.Main
             this.mnuFKTVR2008List.Click += new System.EventHandler(this.mnuFKTVR2008List_Click);
             // line 885
             this.menuPrint.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 890
-            this.mnuPrescription.Click += new System.EventHandler(this.mnuPrescription_Click);
             // line 907
             this.mnuCreateEprescription.Click += new System.EventHandler(this.mnuCreateEprescription_Click);
             // line 912

@@ -434,27 +434,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetPrescriptionForm' and no accessible extension method 'GetPrescriptionForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuPatientPrescription</c> control.
-        /// </summary>
-        private void OpenPrescription()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetPrescriptionForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch' and no accessible extension method 'OpenSearch' accepting a first argument of type 'frmOPUS' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuPatientsRecall</c> control.

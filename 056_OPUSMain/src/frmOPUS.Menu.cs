@@ -229,6 +229,26 @@ namespace OPUS.Main
             this.CreateDatabase();
         }
 
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuPatientPrescription</c> control.
+        /// </summary>
+        private void OpenPrescription()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetPrescriptionForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
         // RALLAVIK/Main/frmRALLAVIK.cs, the only member that copy adds to frmOPUS (no designer piece creates mnuMunicipalityTypeSupport yet)
     }
     #endregion frmOPUS

@@ -1,0 +1,39 @@
+// Written from their callers: the handler that the designer wires to the Print menu's mnuPrescription
+// (frmOPUS.2.Designer.cs), which opens the prescription printout through OpenPrescription (frmOPUS.Menu.cs), and
+// OpenInvoicePayment, which the Accounting menu's mnuInvoicePayment handlers (frmOPUS.4.2.cs) and the Elderix
+// functions of the other versions' timers (frmOPUS.9.cs, frmOPUSMain.Waiting.cs) call with the Elderix function,
+// the V8 ids and the Elderix parameter: it opens the payment window through 007's Service.GetPaymentForm, handing
+// it the pay terminal of the active business (none when no terminal is set up for it).
+using System;
+using System.Collections.Generic;
+using System.Windows.Forms;
+using OPUS.BusinessLogic.Entities;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS
+    {
+        private void mnuPrescription_Click(object sender, EventArgs e)
+        {
+            OpenPrescription();
+        }
+
+        private void OpenInvoicePayment(string elderixFunction, List<int> v8Ids, string elderixParameter)
+        {
+            try
+            {
+                this.Refresh();
+                PayTerminal payTerminal = _payTerminalController != null ? _payTerminalController.CurrentPayTerminal : null;
+                Form newForm = ClassicServiceObject.GetPaymentForm(ref payTerminal, elderixFunction, v8Ids, elderixParameter);
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+    }
+}
