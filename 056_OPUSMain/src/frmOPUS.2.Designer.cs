@@ -878,6 +878,7 @@ namespace OPUS.Main
             this.mnuEreceptNorwayPresInUse.Size = new System.Drawing.Size(138, 22);
             this.mnuEreceptNorwayPresInUse.Text = "Pres. In Use";
             this.mnuEreceptNorwayPresInUse.Visible = false;
+            this.mnuEreceptNorwayPresInUse.Click += new System.EventHandler(this.mnuEreceptNorwayPresInUse_Click);
             // mnuEreceptNorwayStopPatient
             this.mnuEreceptNorwayStopPatient.Name = "mnuEreceptNorwayStopPatient";
             this.mnuEreceptNorwayStopPatient.Size = new System.Drawing.Size(138, 22);

@@ -30,6 +30,7 @@ using OPUS.UI.Scheduler;
 using Msg = OPUS.BusinessLogic.Coordinators.MessageBroker;
 using Timer = System.Windows.Forms.Timer;
 using Rallavik.SFM;
+using Rallavik.ERecept.Adapters;
 using Resources = OPUS.Main.Properties.Resources;
 
 namespace OPUS.Main
@@ -173,6 +174,60 @@ namespace OPUS.Main
             toolTip.SetToolTip(_cmdFMNotifications, string.Format(Resources.OPUS_cmdFMNotifications_ToolTip, prescriptionMessages, totalMessages - prescriptionMessages));
         }
 
+
+        private void mnuEreceptNorwayPresInUse_Click(object sender, EventArgs e)
+        {
+            this._openForskrivningsModul = true;
+
+                // A patient must be selected: ActorID 0 means none, and the actor must be a
+                // person.
+                if (OpusGlobal.Instance().ActiveCustomer.ActorID == 0 || OpusGlobal.Instance().ActiveCustomer.ActorType != ActorType.PersonActor)
+                {
+                    UserMessage.ShowInformation(Resources.str_Epres_NoPatient_Message);
+                    return;
+                }
+
+                if (EprescriptionOKToUse(false))
+                {
+                    try
+                    {
+                        DataSet userByIdDs = this._objGlobal.MainWebService.GetUserById(OpusGlobal.Instance().ActiveUser.UserID);
+                        bool isPrescriber = OpusConvertDBNull.NullToBool(userByIdDs.Tables["User"].Rows[0]["EprescriptionPrescriber"]);
+                        bool isAssistant = OpusConvertDBNull.NullToBool(userByIdDs.Tables["User"].Rows[0]["EprescriptionAssistant"]);
+                        string userFullName = OpusConvertDBNull.NullToString(userByIdDs.Tables["User"].Rows[0]["FullName"]);
+                        string userName = OpusConvertDBNull.NullToString(userByIdDs.Tables["ExternalUser"].Rows[0]["Username"]);
+                        string password = OpusConvertDBNull.NullToString(userByIdDs.Tables["ExternalUser"].Rows[0]["Password"]);
+
+                        var helper = new OPUS.UI.Main.Helper.EPrescriptionNorwayFMHelper();
+                        var fmOrganization = helper.GetFMOrganization();
+
+                        if (!isAssistant && !isPrescriber)
+                        {
+                            if (_openForskrivningsModul)
+                            {
+                                UserMessage.ShowInformation(Resources.ePrescription_Assistant_Or_Prescriber_Not_Added);
+                            }
+                        }
+
+                        // The view receives its own controller with a new adapter, separate from
+                        // _ePrescriptionController.
+                        var args = new OpenEprescriptionNorwayEventArgs
+                                       {
+                                           EprescriptionController = new EprescriptionController(new ProxyForskrivningsModulAdapter()),
+                                           PatientRow = OpusGlobal.Instance().ActiveCustomer.drActor,
+                                           UserName = userName,
+                                           UserPassword = password,
+                                           HerId = fmOrganization.HerId
+                                       };
+
+                        Msg.Instance().PostMessage(this, args, MessageQueues.Default);
+                    }
+                    catch (Exception err)
+                    {
+                        HandleError(err);
+                    }
+                }
+        }
 
         #endregion
         #region pasienter

@@ -109,8 +109,6 @@ namespace OPUS.Main
             this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // line 924
             this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
-            // line 930
-            this.mnuEreceptNorwayPresInUse.Click += new System.EventHandler(this.mnuEreceptNorwayPresInUse_Click);
             // line 942
             this.mnuLakarIntASV6.Click += new System.EventHandler(this.mnuLakarIntASV6_Click);
             // line 964
