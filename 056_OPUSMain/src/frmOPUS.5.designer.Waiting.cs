@@ -251,19 +251,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'OpenALVENIANewEmployeeEventArgs' does not exist in the namespace 'OPUS.BusinessLogic.EventArg.OpenView'
-        private void OpusGlobal_OpenAddEmployeeWindow(object sender, EventArgs e)
-        {
-            try
-            {
-                BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(this, new BusinessLogic.EventArg.OpenView.OpenALVENIANewEmployeeEventArgs());
-            }
-            catch (Exception ex)
-            {
-                this.HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenTreatmentPlan' does not exist in the current context
         private void OpusGlobal_OpenTreatmentPlan(System.Collections.Generic.List<int> ints)
         {

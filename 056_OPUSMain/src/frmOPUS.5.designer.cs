@@ -125,6 +125,18 @@ namespace OPUS.Main
         }
 
 
+        private void OpusGlobal_OpenAddEmployeeWindow(object sender, EventArgs e)
+        {
+            try
+            {
+                BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(this, new OtherCompanies.EventArg.OpenView.OpenALVENIANewEmployeeEventArgs());
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
+
         private void OpusGlobal_UserMessage_ShowInformation(string text)
         {
             UserMessage.ShowInformation(text);

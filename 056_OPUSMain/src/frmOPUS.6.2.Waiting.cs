@@ -482,12 +482,6 @@ namespace OPUS.Main
             frmBehGrupp.ShowDialog();
         }
 
-        // waits for: The type or namespace name 'OpenALVENIANewEmployeeEventArgs' could not be found
-        private void mnuAlveniaNewEmployeeToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            MessageBroker.Instance().PostMessage(this, new OpenALVENIANewEmployeeEventArgs());
-        }
-
         // waits for: 'Service' does not contain a definition for 'GetHELFOLinkSettings' and no accessible extension method 'GetHELFOLinkSettings' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Link settings form

@@ -12,6 +12,7 @@ using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.EventArg;
 using OPUS.BusinessLogic.EventArg.OpenView;
 using OPUS.BusinessLogic.Helpers;
+using OPUS.OtherCompanies.EventArg.OpenView;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.UI.General;
@@ -104,6 +105,11 @@ namespace OPUS.Main
 
 
 
+
+        private void mnuAlveniaNewEmployeeToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            MessageBroker.Instance().PostMessage(this, new OpenALVENIANewEmployeeEventArgs());
+        }
 
         #region [ Helfo ]
 

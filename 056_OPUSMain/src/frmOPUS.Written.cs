@@ -51,6 +51,7 @@ namespace OPUS.Main
             _objGlobal.UserMessage_ShowError = OpusGlobal_UserMessage_ShowError;
             _objGlobal.UserMessage_ShowInformation = OpusGlobal_UserMessage_ShowInformation;
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
+            _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
 
             SetPermissions();
             Translate();
@@ -173,6 +174,7 @@ namespace OPUS.Main
             SetUp(this.mnuAlveniaPatientStatus, "mnuAlveniaPatientStatus", "Patient status");
             SetUp(this.mnuAlveniaTreatmentGroups, "mnuAlveniaTreatmentGroups", "Treatment groups");
             SetUp(this.mnuAlveniaNewEmployee, "mnuAlveniaNewEmployee", "New provider");
+            this.mnuAlveniaNewEmployee.Click += new EventHandler(this.mnuAlveniaNewEmployeeToolStripMenuItem_Click);
 
             // menuWindow (the MDI window list of mainMenu1)
             this.menuWindow.DropDownItems.AddRange(new ToolStripItem[] {
