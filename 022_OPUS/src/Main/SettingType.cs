@@ -18,6 +18,8 @@ namespace OPUS.Main
         Business = 13,
         // 007's UpgradeSupport reads a clinic setting: the clinic is the business.
         Clinic = Business,
+        // 055's CallingSettings reads the recall notice setting of the owner it names, the active business.
+        OwnerSetting = Business,
         Enterprise = 14,
         EmployeeBusiness = 15,
         GroupLocation = 20,

@@ -9,6 +9,12 @@ namespace OPUS.Main
     public enum eWorkingHourStatus
     {
         Active = 1,
-        Deleted = 2
+        Deleted = 2,
+        // The appointment book (055) names the status in force with these words (WorkingHour's default, the
+        // rows UIScheduler writes as valid, the OK test of a shown working hour): the same value as Active.
+        Normal = Active,
+        Valid = Active,
+        OK = Active,
+        Ok = Active
     }
 }
