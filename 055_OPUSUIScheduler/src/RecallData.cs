@@ -240,7 +240,7 @@ namespace OPUS.UI.Scheduler
             if (opusGlobal.ActiveCustomer.ActorID == patientLinkID)
             {
                 // Ensure that the customer cannot be linked to itself
-                UserMessage.ShowWarning(Resources.RecallData_Patient_LinkToItself_Message);
+                UserMessage.ShowWarning(Properties.Resources.RecallData_Patient_LinkToItself_Message);
                 return false;
             }
             success = opusGlobal.SchedulerWebService.LinkRecallPatients(_patientID, patientLinkID);
@@ -259,7 +259,7 @@ namespace OPUS.UI.Scheduler
             }
             else
             {
-                UserMessage.ShowWarning(Resources.frmRecall_msgNoMatch_Text.Replace("\\n", "\n"));
+                UserMessage.ShowWarning(Properties.Resources.frmRecall_msgNoMatch_Text.Replace("\\n", "\n"));
             }
             return success;
         }
@@ -283,20 +283,20 @@ namespace OPUS.UI.Scheduler
                 {
                     if (dr["BookingDuration"] == DBNull.Value)
                     {
-                        UserMessage.ShowInformation(Resources.frmRecall_msgDuration_Text);
+                        UserMessage.ShowInformation(Properties.Resources.frmRecall_msgDuration_Text);
                         return false;
                     }
                     // A booking duration below 5 stops the save, so 4 is refused and 5 is
                     // accepted.
                     if (int.Parse(dr["BookingDuration"].ToString()) < 5)
                     {
-                        UserMessage.ShowInformation(Resources.frmRecall_msgDuration_min5_Text);
+                        UserMessage.ShowInformation(Properties.Resources.frmRecall_msgDuration_min5_Text);
                         return false;
                     }
 
                     if (dr["RecallInterval"] == DBNull.Value)
                     {
-                        UserMessage.ShowInformation(Resources.frmRecall_msgInterval_Text);
+                        UserMessage.ShowInformation(Properties.Resources.frmRecall_msgInterval_Text);
                         return false;
                     }
                     // NextRecall is cast without a DBNull check, so a recall saved without a next
@@ -306,7 +306,7 @@ namespace OPUS.UI.Scheduler
                     // goes on.
                     if (recallDate < DateTime.Now)
                     {
-                        UserMessage.ShowInformation(Resources.frmRecall_msgPassDateRev_Text);
+                        UserMessage.ShowInformation(Properties.Resources.frmRecall_msgPassDateRev_Text);
                         return true;
                     }
                 }

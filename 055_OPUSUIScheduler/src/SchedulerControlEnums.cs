@@ -105,3 +105,17 @@ namespace OPUS.UI.Scheduler
         PrefferedAsSecondTime = 11
     }
 }
+
+namespace OPUS.UI.Scheduler
+{
+    // Written from its callers: the place of a booking period within the booking's column (frmBooking gives
+    // the employees' period arrays pos1..pos4; UIScheduler.4 gives each different employee the next one and
+    // leaves a fifth at the default pos1). The values are new: no SQL or seed data of the first commit names them.
+    public enum ePosition
+    {
+        pos1 = 0,
+        pos2 = 1,
+        pos3 = 2,
+        pos4 = 3
+    }
+}

@@ -1,0 +1,68 @@
+// Written from their callers: types of the appointment book that stand nowhere in the first commit.
+using System;
+
+namespace OPUS.UI.Scheduler
+{
+    // The settings holders (SettingHandler and its CallingSettings) name this interface; no caller reads a member of it.
+    public interface ISettings
+    {
+    }
+
+    // A recall's ways of notice, as flags (RecallData ORs and tests them against RecallSetting.NotifyType).
+    // Values: the same bits as DeliveryMessageType (frmPrintRecallCard reads RecallSetting.NotifyType as one).
+    [Flags]
+    public enum NotifiType
+    {
+        PrintedCard = 1,
+        Mail = 2,
+        SMS = 4
+    }
+
+    // How a booking's notice is delivered, as flags (Booking.DeliveryMessageType, RecallSetting.NotifyType).
+    // 022's BookingFetcher leaves out "DeliveryMessageType != 7" (card, e-mail and SMS together), and 070's
+    // update 1519 sets DeliveryMessageType = Called (1) for bookings called by card: CallingCard 1, Email 2,
+    // Sms 4, their sum 7. The other values are new.
+    [Flags]
+    public enum DeliveryMessageType : short
+    {
+        NotSet = 0,
+        CallingCard = 1,
+        Email = 2,
+        Sms = 4,
+        SMSSystemPrinterEmail = CallingCard | Email | Sms
+    }
+}
+
+namespace OPUS.UI.Scheduler
+{
+    // The kind of a preblock (Preblock.PreblockType, a tinyint). The first eight in the order that
+    // UIScheduler.3.2 and PreblockToolTipHelper list them in their switches; the values are new: no SQL or
+    // seed data of the first commit names them.
+    public enum ePreblockType : byte
+    {
+        None = 0,
+        Standard = 1,
+        Administration = 2,
+        Price = 3,
+        Treatment = 4,
+        Patient = 5,
+        Recall = 6,
+        Internet = 7
+    }
+}
+
+namespace OPUS.Data.Scheduler
+{
+    // The age groups a preblock is narrowed to or widened by (Preblock.PatientHealthGroup/-None): bits, as
+    // UIScheduler.9's IsAge tests them (a power of two each). The values are new: no SQL or seed data of the
+    // first commit names them.
+    [Flags]
+    public enum ePatientHealthGroup
+    {
+        None = 0,
+        ChildSlotAge = 1,
+        ChildAge = 2,
+        YoungAdult = 4,
+        OldAge = 8
+    }
+}
