@@ -21,6 +21,10 @@ namespace OPUS.Main
         CANCELLED = Cancelled,
         CANCELLED_LATE = 9,
         CANCELLED_NO_SHOW = 10,
-        CANCELLED_NON_ARRIVAL = 11
+        CANCELLED_NON_ARRIVAL = 11,
+        // 055's repeat booking writes its new rows as Booked and reads its removed ones as Deleted: the booking in
+        // force and the one deleted in the appointment book.
+        Booked = Active,
+        Deleted = DeletedBySchedular
     }
 }

@@ -7,6 +7,8 @@ namespace OPUS.Data.Scheduler
     public enum PreblockDataSelection
     {
         None = 0,
+        // 055's appointment book asks for the basic data: the rows alone, no selection added.
+        BasicData = None,
         GET_RESOURCE = 1,
         GET_ITEMCODEGROUP = 2
     }

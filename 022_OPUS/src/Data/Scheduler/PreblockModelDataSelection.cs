@@ -7,6 +7,8 @@ namespace OPUS.Data.Scheduler
     public enum PreblockModelDataSelection
     {
         None = 0,
+        // 055's appointment book asks for the basic data: the rows alone, no selection added.
+        BasicData = None,
         lnkPreblockBasicsItemCodeGroup = 1,
         ItemCodeGroupList = 2
     }
