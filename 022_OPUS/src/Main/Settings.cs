@@ -203,6 +203,8 @@ namespace OPUS.Main
         EndTime = 2,
         ShowNumberOfDays = 3,
         LastPlanner = 4,
+        // 055's UIScheduler opens the planner chosen last (its default planner) under this name.
+        Selcted_DefaultPlannerID = LastPlanner,
         BookingFontBold = 5,
         BookingFontItalic = 6,
         BookingFontName = 7,

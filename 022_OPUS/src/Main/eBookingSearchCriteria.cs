@@ -4,6 +4,9 @@ namespace OPUS.Main
     public enum eBookingSearchCriteria
     {
         Normal = 1,
-        EmployeeResource = 2
+        EmployeeResource = 2,
+        // 055's appointment book reads all bookings of its employees and resources: those the Normal search
+        // finds by resource or by employee.
+        All = Normal
     }
 }

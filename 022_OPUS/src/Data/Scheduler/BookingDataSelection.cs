@@ -15,6 +15,8 @@ namespace OPUS.Data.Scheduler
         Treatment = 32,
         BookingHistory = 64,
         SMS = 128,
-        StartEnd = 256
+        StartEnd = 256,
+        // 055's appointment book reads its shown bookings with every table the booking fetcher can add.
+        All_ = Period | Resource | Employee | Patient | User | Treatment | BookingHistory | SMS
     }
 }
