@@ -142,13 +142,13 @@ namespace OPUS.UI.Scheduler
             //hvis forhåndsbestillingen er udløbet, skal det tilføjes til teksten
             if (preblock.ExpireDate != new DateTime() && DateTime.Compare(preblock.ExpireDate, DateTime.Now) < 0)
             {
-                message.AppendLine(string.Format(Resources.frmPreblockUpdate_ExpiredFlagg_Text, preblock.ExpireDate.ToShortDateString()));
+                message.AppendLine(string.Format(Properties.Resources.frmPreblockUpdate_ExpiredFlagg_Text, preblock.ExpireDate.ToShortDateString()));
                 message.AppendLine();
             }
 
             //forhåndsblokering type
             string preBlockTypeTranslation = GetPreBlockTypeTranslation(preblock.PreBlockType);
-            message.AppendLine(string.Format("{0}: {1}", Resources.frmPreblock_grpType_Text, preBlockTypeTranslation));
+            message.AppendLine(string.Format("{0}: {1}", Properties.Resources.frmPreblock_grpType_Text, preBlockTypeTranslation));
             message.AppendLine();
 
             //hvis forhåndsblokering type er ude, skal den information også vises.
@@ -157,14 +157,14 @@ namespace OPUS.UI.Scheduler
                 string allowAllRescheduleintl;
                 if (preblock.AllowAllReschedule)
                 {
-                    allowAllRescheduleintl = Resources.Preblock_ToolTip_Yes;
+                    allowAllRescheduleintl = Properties.Resources.Preblock_ToolTip_Yes;
                 }
                 else
                 {
-                    allowAllRescheduleintl = Resources.Preblock_ToolTip_No;
+                    allowAllRescheduleintl = Properties.Resources.Preblock_ToolTip_No;
                 }
 
-                message.AppendLine(string.Format("{0}: {1}", Resources.frmPreblock_chkAllowAllReschedule_Text, allowAllRescheduleintl));
+                message.AppendLine(string.Format("{0}: {1}", Properties.Resources.frmPreblock_chkAllowAllReschedule_Text, allowAllRescheduleintl));
                 message.AppendLine();
             }
 
@@ -201,15 +201,15 @@ namespace OPUS.UI.Scheduler
             // No.
             if (preblock.IsBlocking)
             {
-                preBlockCanBeCircumvented = Resources.Preblock_ToolTip_No;
+                preBlockCanBeCircumvented = Properties.Resources.Preblock_ToolTip_No;
             }
             else
             {
-                preBlockCanBeCircumvented = Resources.Preblock_ToolTip_Yes;
+                preBlockCanBeCircumvented = Properties.Resources.Preblock_ToolTip_Yes;
             }
 
             message.AppendLine();
-            message.AppendLine(string.Format("{0}: {1}", Resources.PreBlock_CanBeCircumvented, preBlockCanBeCircumvented));
+            message.AppendLine(string.Format("{0}: {1}", Properties.Resources.PreBlock_CanBeCircumvented, preBlockCanBeCircumvented));
 
 
             // The blank separator line is added only when at least one of the two names will
@@ -279,25 +279,25 @@ namespace OPUS.UI.Scheduler
                     preBlockTypeTranslation = string.Empty;
                     break;
                 case ePreblockType.Standard:
-                    preBlockTypeTranslation = Resources.Preblock_ToolTip_Standard;
+                    preBlockTypeTranslation = Properties.Resources.Preblock_ToolTip_Standard;
                     break;
                 case ePreblockType.Administration:
-                    preBlockTypeTranslation = Resources.Preblock_ToolTip_Administration;
+                    preBlockTypeTranslation = Properties.Resources.Preblock_ToolTip_Administration;
                     break;
                 case ePreblockType.Price:
-                    preBlockTypeTranslation = Resources.Preblock_ToolTip_Price;
+                    preBlockTypeTranslation = Properties.Resources.Preblock_ToolTip_Price;
                     break;
                 case ePreblockType.Treatment:
-                    preBlockTypeTranslation = Resources.Preblock_ToolTip_Treatment;
+                    preBlockTypeTranslation = Properties.Resources.Preblock_ToolTip_Treatment;
                     break;
                 case ePreblockType.Patient:
-                    preBlockTypeTranslation = Resources.Preblock_ToolTip_Patient;
+                    preBlockTypeTranslation = Properties.Resources.Preblock_ToolTip_Patient;
                     break;
                 case ePreblockType.Recall:
-                    preBlockTypeTranslation = Resources.Preblock_ToolTip_Recall;
+                    preBlockTypeTranslation = Properties.Resources.Preblock_ToolTip_Recall;
                     break;
                 case ePreblockType.Internet:
-                    preBlockTypeTranslation = Resources.Preblock_ToolTip_Internet;
+                    preBlockTypeTranslation = Properties.Resources.Preblock_ToolTip_Internet;
                     break;
             }
 

@@ -66,3 +66,39 @@ namespace OPUS.Data.Scheduler
         OldAge = 8
     }
 }
+
+namespace OPUS.UI.Scheduler
+{
+    // What an unavailable booking category blocks (Booking row's ValidFor, read by UIScheduler.11's free-time
+    // check): the employee or the resource; the same numbers as Booking.TValidFor.
+    public enum primOption : short
+    {
+        employee = 0,
+        resource = 1
+    }
+
+    // A booking's history entry (BookingHistory.BookingHistoryType): the same numbers as 022's eBookingStatus
+    // states of the same meaning (Absentee 2, Cancelled 3, MovedPatient 4, MovedClinic 5, MovedQS 6,
+    // DeletedBySchedular 7 for a cancel by the clinic); Unknown 0 is new.
+    public enum eBookingHistoryType
+    {
+        Unknown = 0,
+        Absentee = 2,
+        CanceledPatient = 3,
+        MovedPatient = 4,
+        MovedClinic = 5,
+        MovedQuickCallSystem = 6,
+        CanceledClinic = 7
+    }
+
+    // The planner's colouring of bookings (Planner.Colour; SchedulerUI.5 shows the stored value 5 as the
+    // default). The values are new: no SQL or seed data of the first commit names them.
+    public enum eColorToDisplay
+    {
+        ctdDefault = 0,
+        ctdPride = 1,
+        ctdOwner = 2,
+        ctdPatient = 3,
+        ctdMoney = 4
+    }
+}

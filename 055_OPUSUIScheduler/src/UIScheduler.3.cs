@@ -1,6 +1,6 @@
 using OPUS.BusinessLogic;
 using OPUS.UI.General;
-using OPUS.UI.Main.Forms.NoteTracker;
+// stands nowhere: using OPUS.UI.Main.Forms.NoteTracker;
 using System;
 using System.Windows.Forms;
 

@@ -5,24 +5,24 @@ using System.Drawing;
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinGrid;
 using log4net;
-using OPUS.BusinessLogic.Main;
+// stands nowhere: using OPUS.BusinessLogic.Main;
 using OPUS.UI.General;
 using OPUS.UI.Main;
-using OPUS.UI.Main.Helpers;
-using OPUS.UI.Scheduler._Helpers;
-using OPUS.UI.Scheduler.Forms;
-using OPUS.Data.CommonGeneral;
+// stands nowhere: using OPUS.UI.Main.Helpers;
+// stands nowhere: using OPUS.UI.Scheduler._Helpers;
+// stands nowhere: using OPUS.UI.Scheduler.Forms;
+// stands nowhere: using OPUS.Data.CommonGeneral;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
-using OPUS.BusinessLogic.General;
-using OPUS.BusinessLogic.Scheduler;
-using OPUS.BusinessLogic.Scheduler.Forms;
-using OPUS.BusinessLogic.Scheduler.Forms.Procedures;
-using OPUS.Core;
-using OPUS.Core.Constants;
-using OPUS.Core.Structs;
+// stands nowhere: using OPUS.BusinessLogic.General;
+// stands nowhere: using OPUS.BusinessLogic.Scheduler;
+// stands nowhere: using OPUS.BusinessLogic.Scheduler.Forms;
+// stands nowhere: using OPUS.BusinessLogic.Scheduler.Forms.Procedures;
+// stands nowhere: using OPUS.Core;
+// stands nowhere: using OPUS.Core.Constants;
+// stands nowhere: using OPUS.Core.Structs;
 using OPUS.Main;
-using Resource = OPUS.Data.Main.Resource;
+// stands nowhere: using Resource = OPUS.Data.Main.Resource;
 
 namespace OPUS.UI.Scheduler
 {
@@ -616,7 +616,7 @@ namespace OPUS.UI.Scheduler
         /// startDate to a point from which the caller can continue and reports no position.
         /// </summary>
         private void CheckIfProviderIsAvailable(byte searchForward, ref DateTime startDate, int duration, DateTime freeBlockEndDate,
-            string pride, ref bool _foundPosition, OPUS.Data.Scheduler.TimeSlots tsEmployee, int browseMinutes)
+            string pride, ref bool _foundPosition, TimeSlots tsEmployee, int browseMinutes)
         {
              DateTime toDate = startDate.AddMinutes(duration);
 

@@ -6440,5 +6440,11 @@ namespace OPUS.UI.Scheduler.Properties {
                 return ResourceManager.GetString("WARN_VISUAL_TO_TEXT", resourceCulture);
             }
         }
+            
+        public static string UIScheduler_Recalled {
+            get {
+                return ResourceManager.GetString("UIScheduler_Recalled", resourceCulture);
+            }
+        }
     }
 }

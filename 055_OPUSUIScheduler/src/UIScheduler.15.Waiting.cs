@@ -1,0 +1,434 @@
+// Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
+// Moved unchanged from UIScheduler.15.cs; each member with its first error:
+//   internal object OpenListWaitingList(Form parentForm, eWatchList typeOfList, eWaitingListMo  --  CS0246: The type or namespace name 'frmWatchList' could not be found
+//   public Form GetAppointmentsForm()  --  CS0246: The type or namespace name 'frmAppointments' could not be found
+//   public bool PrintAppointmentsByPatientID(int actorID)  --  CS0234: The type or namespace name 'rptAppointments' does not exist in the namespace 'OPUS.UI.Scheduler.Reports'
+//   public bool printRecallReminder(DataSet ds)  --  CS0117: 'MinorApplicationType' does not contain a definition for 'Public'
+//   public Form GetWaitingListStatisticsForm(bool isStartedFromElderix = false)  --  CS0117: 'frmWaitingListStatistics' does not contain a definition for 'IsStartedFromElderix'
+//   public Form GetPrintRecallCardsForm()  --  CS0246: The type or namespace name 'frmPrintRecallCard' could not be found
+//   public Form GetBatchBookingsForm()  --  CS0246: The type or namespace name 'frmGetBatchBookings' could not be found
+//   public void OpenEmployeeDay(Form parent)  --  CS0246: The type or namespace name 'EmpDayUI' could not be found
+//   public DialogResult OpenSchedulerSetting()  --  CS0246: The type or namespace name 'frmSchedulerSetting' could not be found
+//   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found
+//   public Form GetToDayForm()  --  CS0246: The type or namespace name 'frmToday' could not be found
+//   internal void OpenPlannerNote(int plannerNoteID, DateTime plannerDate, Resource plannerRes  --  CS0246: The type or namespace name 'PlannerNoteUI' could not be found
+//   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found
+//   public void OpenPreblock(Form parentForm)  --  CS0246: The type or namespace name 'frmPreblock' could not be found
+//   public Form GetSchedulerForm(Size mdiParentSize)  --  CS0246: The type or namespace name 'SchedulerUI' could not be found
+//   public Form GetAppointmentStatistics()  --  CS0246: The type or namespace name 'frmAppointmentStatistics' could not be found
+//   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found
+//   public Form GetResourceForm()  --  CS0246: The type or namespace name 'ResourceUI' could not be found
+//   public void OpenResourceDialog()  --  CS0246: The type or namespace name 'ResourceUI' could not be found
+//   public void OpenPlannerDialog()  --  CS0246: The type or namespace name 'frmPlanner' could not be found
+//   internal DialogResult OpenNewBooking(bool openForm, Form parentForm, ArrayList arrBookings  --  CS0103: The name 'ValidateBookings' does not exist in the current context
+//   private bool CallCenterBookingIsOk(TimeSlots workingHours, Booking booking)  --  CS0117: 'PlannerSettings' does not contain a definition for 'InheritEmpBooking'
+//   public DataSet OpenBookRecall(  --  CS0246: The type or namespace name 'frmBookRecall' could not be found
+//   internal void OpenBooking(Form parentForm, Booking selectedBooking, TimeSlots workinghours  --  CS0246: The type or namespace name 'frmAppointments' could not be found
+//   public void OpenTreatment(Treatment treatment)  --  CS0246: The type or namespace name 'TreatmentUI' could not be found
+//   public Resources resources  --  CS0103: The name 'Planner_Changed' does not exist in the current context
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Drawing;
+using System.Linq;
+using System.Windows.Forms;
+using OPUS.Data.Main;
+using OPUS.Data.Scheduler;
+using OPUS.Exceptions;
+using OPUS.Extensions;
+using OPUS.General;
+using OPUS.Global;
+using OPUS.Main;
+using OPUS.OPUSWebService.Customer;
+using OPUS.SchedulerWebServiceV7;
+using OPUS.UI;
+using OPUS.UI.Forms;
+using OPUS.UI.General;
+using AuditTable = OPUS.Main.AuditTable;
+
+namespace OPUS.UI.Scheduler
+{
+    public partial class UIScheduler
+    {
+        /// <summary>
+        /// It will open either ListWaitingList or AppointmentRecallWatchList screen depending on the mode.
+        /// </summary>
+        /// <param name="parentForm">Parent form for the dialog.</param>
+        /// <param name="typeOfList">Type of the waitinglist. eg. DesiredWatchList, DesiredAppmtList, PendingAppmtList, PeriodicAppmtList.</param>
+        /// <param name="listMode">List mode. (Dialog,MDI)</param>
+        internal object OpenListWaitingList(Form parentForm, eWatchList typeOfList, eWaitingListMode listMode)
+        {
+            frmWatchList f = new frmWatchList(this, typeOfList, listMode);
+
+            // Only Dialog mode is supported here; the other mode throws. The method always returns
+            // null.
+            if (listMode == eWaitingListMode.Dialog)
+            {
+                f.ShowDialog(parentForm);
+            }
+            else
+            {
+                throw new Exception("Old function, use GetListWaitingListForm instead");
+            }
+            return null;
+        }
+
+        public Form GetAppointmentsForm()
+        {
+            // Returns null when no patient is selected, so callers must handle a missing form.
+            if (!OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient))
+                return null;
+
+            return new frmAppointments(this);
+        }
+
+        public bool PrintAppointmentsByPatientID(int actorID)
+        {
+            // Returns false without printing when no patient is selected.
+            if (!OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient))
+                return false;
+
+            var ds = OpusGlobal.Instance().SchedulerWebService.GetAppointments(actorID, false, false, false, new ArrayList(), false);
+            Reports.rptAppointments rpt = new UI.Scheduler.Reports.rptAppointments(ds, false, false, false, false, true, false);
+            PrintUI.PrintReport(rpt, PrintType.Default);
+            return true;
+        }
+
+        public bool printRecallReminder(DataSet ds)
+        {
+            // Business-specific report texts are requested when the business uses them, or for the
+            // public application in Sweden; otherwise business ID 0 is passed.
+            DataSet dsRptTexts = OpusGlobal.Instance().MainWebService.GetReportTexts(OpusGlobal.Instance().ActiveBusiness.UseCompanySpecificReportTexts || (OpusGlobal.Instance().App.MinorType == MinorApplicationType.Public && OpusGlobal.Instance().App.Country == OpusCountry.Sweden) ? OpusGlobal.Instance().ActiveBusiness.BLID : default(int), 460);
+            // No printing happens and nothing is logged if the report texts are missing.
+            if (dsRptTexts.Tables["rptTekster"].Rows.Count < 1)
+            {
+                UserMessage.ShowWarning(Properties.Resources.frmPrintRecallCard_errMsg_rptTextsMissing);
+                return false;
+            }
+            else
+            {
+                String Text = Functions.NotDBNullString(dsRptTexts.Tables["rptTekster"].Rows[0]["Overskrift"]);
+                String Header = Functions.NotDBNullString(dsRptTexts.Tables["rptTekster"].Rows[0]["Tekst"]);
+
+                Reports.rptRecallCard rpt = new UI.Scheduler.Reports.rptRecallCard(ds, "Patient", false, false, Text, Header);
+                PrintUI.PrintReport(rpt, PrintType.Recall_7007);
+                ArrayList records = new ArrayList();
+                // One log record is written for each patient row on the recall report, stamped
+                // with today's date. Nothing is inserted for an empty table.
+                foreach (DataRow dr in ds.Tables["Patient"].Rows)
+                {
+                    var regDataRecord = new DataRecord();
+                    regDataRecord.Code = 22602;
+                    regDataRecord.Status = "U";
+                    regDataRecord.BusinessLicenseID = OpusGlobal.Instance().ActiveBusiness.BLID;
+                    regDataRecord.CustomerID = (int)dr["ActorID"];
+                    regDataRecord.EmployeeLicenseID = OpusGlobal.Instance().ActiveEmployee.ELID;
+                    regDataRecord.RecordText = Properties.Resources.RecordText_SentReminderRecall + " " + DateTime.Today.ToShortDateString();
+                    records.Add((DataRecord)regDataRecord);
+                }
+
+                if (records.Count > 0)
+                    OpusGlobal.Instance().InsertRecords(this, records);
+
+                return true;
+            }
+
+        }
+
+        public Form GetWaitingListStatisticsForm(bool isStartedFromElderix = false)
+        {
+            return new frmWaitingListStatistics()
+            {
+                IsStartedFromElderix = isStartedFromElderix
+            };
+        }
+
+        public Form GetPrintRecallCardsForm()
+        {
+            return new frmPrintRecallCard();
+        }
+
+        public Form GetBatchBookingsForm()
+        {
+            return new frmGetBatchBookings(BatchObjectType.BatchPrint);
+        }
+
+        public void OpenEmployeeDay(Form parent)
+        {
+            var tmp = new EmpDayUI(this);
+            tmp.Display(parent);
+        }
+
+        public DialogResult OpenSchedulerSetting()
+        {
+            DialogResult result = new frmSchedulerSetting(this).ShowDialog();
+            // Appointments are refreshed only when the settings dialog is confirmed with OK.
+            if (result == DialogResult.OK)
+            {
+                RefreshAppointments(this);
+            }
+            return result;
+        }
+
+        public void OpenPlannerEmployee(Form parentForm, int employeeID)
+        {
+            new frmPlannerEmployee(employeeID, this).ShowDialog(parentForm);
+            // The employee data is refreshed after the dialog closes, whatever result it returned.
+            var opus = OpusGlobal.Instance();
+            opus.RefreshActiveEmployee(this, employeeID);
+            opus.RefreshEmployees(this);
+        }
+
+        public Form GetToDayForm()
+        {
+            return new frmToday();
+        }
+
+        internal void OpenPlannerNote(int plannerNoteID, DateTime plannerDate, Resource plannerResource)
+        {
+            new PlannerNoteUI(this, plannerNoteID, plannerDate, plannerResource).DisplayDialog();
+        }
+
+        public void OpenBookingModel(Form parentForm)
+        {
+            new frmBookingModel(this).ShowDialog(parentForm);
+        }
+
+        public void OpenPreblock(Form parentForm)
+        {
+            new frmPreblock().ShowDialog(parentForm);
+
+            //refresh preblock model
+            GetPreblockModelDynamic();
+        }
+
+        /// <summary>
+        /// Gets the scheduler form.
+        /// </summary>
+        public Form GetSchedulerForm(Size mdiParentSize)
+        {
+            // Data is reloaded from the database each time a scheduler form is created.
+            RefreshFromDB();
+            return new SchedulerUI(this, mdiParentSize).frm;
+        }
+
+        public Form GetAppointmentStatistics()
+        {
+            return new frmAppointmentStatistics();
+        }
+
+        public Form GetChildAllowanceReport()
+        {
+            return new frmChildAllowanceReport();
+        }
+
+        public Form GetResourceForm()
+        {
+            return new ResourceUI().frm;
+        }
+
+        public void OpenResourceDialog()
+        {
+            new ResourceUI().DisplayDialog();
+        }
+
+        public void OpenPlannerDialog()
+        {
+            var f = new frmPlanner(plannerID);
+            f.ShowDialog();
+            // The planner ID is taken from the dialog whatever button closed it.
+            plannerID = f.PlannerID;
+        }
+
+        internal DialogResult OpenNewBooking(bool openForm, Form parentForm, ArrayList arrBookings, string pride, TimeSlots workinghours, bool tagAutoInvoice)
+        {
+            // Without create permission the call returns Cancel before any validation or saving.
+            if (!OpusGlobal.Instance().Permission.HasAccess(Entity.Booking, Permission.Create))
+                return DialogResult.Cancel;
+
+            if (ValidateBookings(parentForm, arrBookings, openForm, openForm, false, false, true))
+            {
+                if (openForm)
+                {
+                    var f = new frmBooking(this, arrBookings, pride, workinghours);
+                    // The booking form may dispose itself while it is being constructed; Cancel is
+                    // returned in that case.
+                    if (f.IsDisposed)
+                        return DialogResult.Cancel;
+                    return f.ShowDialog(parentForm);
+                }
+                else
+                {
+                    if (arrBookings != null)
+                    {
+                        // Only the first booking is checked against the call-centre working hours;
+                        // the remaining bookings in the list are not checked.
+                        if (arrBookings.Count > 0 && !CallCenterBookingIsOk(workinghours, (Booking)arrBookings[0]))
+                            return DialogResult.Cancel;
+
+                        foreach (Booking booking in arrBookings)
+                        {
+                            if (booking.MoveNextRecall)
+                            {
+                                // An empty string means no new recall was made, and the booking
+                                // keeps its existing Recall_GUID.
+                                var newRecallGuiId = OpusGlobal.Instance().UpdateNextRecall(booking.Patient.ActorID, booking.RespEmployeeID, booking.Date);
+
+                                if (newRecallGuiId != "")
+                                {
+                                    booking.Recall_GUID = newRecallGuiId;
+                                }
+                            }
+                        }
+
+                    }
+                    // In the path that doesn't open a form, the bookings are saved directly into
+                    // dsSchedulerBooking; reading that property may first load it for the current
+                    // display range.
+                    if (SaveBooking(parentForm, arrBookings, null, true, openForm, openForm, dsSchedulerBooking, false, true, false, tagAutoInvoice))
+                    {
+                        UI.Scheduler.Booking savedBooking = null;
+                        if (arrBookings.Count != 0)
+                            savedBooking = (UI.Scheduler.Booking)arrBookings[0];
+
+                        long bookingId = 0;
+                        if (savedBooking.BookingID > 0)
+                        {
+                            bookingId = savedBooking.BookingID;
+                        }
+                        else
+                        {
+                            //finding booking
+                            foreach (DataRow row in dsSchedulerBooking.Tables["Booking"].Rows)
+                            {
+                                // After a save, a new row still keeps its pre-save BookingID as
+                                // the Original version, so a row whose current and original IDs
+                                // differ is the one that just got its ID. This only works before
+                                // AcceptChanges below, which resets Original to Current.
+                                if ((int)row["BookingID"] != (int)row["BookingID", DataRowVersion.Original])
+                                {
+                                    bookingId = (int)row["BookingID"];
+                                }
+                            }
+                        }
+
+
+                        frmBooking f = new frmBooking(this, arrBookings, bookingId, workinghours);
+
+                        // This must run after the ID lookup above, because it makes every row's
+                        // Original equal its Current value.
+                        this.dsSchedulerBooking.AcceptChanges();
+
+                        return DialogResult.Yes;
+                    }
+                    else
+                        return DialogResult.No;
+                }
+            }
+            return DialogResult.Cancel;
+        }
+
+        private bool CallCenterBookingIsOk(TimeSlots workingHours, Booking booking)
+        {
+
+            // This only blocks a booking when the inherit setting is on and working hours were
+            // supplied. An empty workingHours list always passes.
+            if (groupSettings[PlannerSettings.InheritEmpBooking].ValueToBool() && workingHours.Count > 0 && GetEmployeesStringForWorkingHours(workingHours, booking) == "")
+            {
+                UserMessage.ShowInformation(Properties.Resources.frmbooking_Callcenter_noSchedule);
+                return false;
+            }
+            return true;
+        }
+
+        public DataSet OpenBookRecall(
+            Form parentForm,
+            DateTime dtmBookFrom,
+            DateTime dtmBookTo,
+            DataSet dsSearchResult,
+            bool recallOtherEmployee,
+            DataRow overrideBookingModel,
+            bool sendToUnverifiedGuardians)
+        {
+            // A fresh transaction ID is generated for every recall-booking session.
+            var transactionID = Guid.NewGuid().ToString();
+
+            new frmBookRecall(
+                dtmBookFrom,
+                dtmBookTo,
+                ref dsSearchResult,
+                transactionID,
+                RectangleClient,
+                recallOtherEmployee,
+                overrideBookingModel,
+                sendToUnverifiedGuardians).ShowDialog(parentForm);
+
+            // The dataset is passed by reference, so the dialog may replace it; the returned value
+            // is whatever the dialog left in it.
+            return dsSearchResult;
+        }
+
+        internal void OpenBooking(Form parentForm, Booking selectedBooking, TimeSlots workinghours)
+        {
+            var booking = selectedBooking;
+            if (selectedBooking.Virtual)
+            {
+                // A virtual booking carries a negative ID whose absolute value is the real booking
+                // ID followed by three extra digits. Negating it and dropping the last three
+                // characters gives the ID used to look up the fetched booking; for example,
+                // -12345007 becomes "12345007" and then 12345. The lookup only searches
+                // _fetchedBookings, so the real booking must already have been fetched.
+                var virtualId = Convert.ToInt64(selectedBooking.BookingID * (-1)).ToString();
+                var idReal = Convert.ToInt32(virtualId.Substring(0, virtualId.Length - 3));
+                booking = (Booking)_fetchedBookings.GetByID(idReal);
+            }
+            // The form edits a clone, so the booking held in _fetchedBookings is not changed
+            // unless the edit is saved and the appointments are refreshed.
+            booking = CloneBooking(booking);
+
+            if (parentForm is frmAppointments)
+            {
+                booking.Patient = (Patient)OpusGlobal.Instance().ActiveCustomer;
+            }
+
+            var arrBookings = new ArrayList();
+            arrBookings.Add(booking);
+
+            // The address-protection check, with its audit log, runs before any booking details
+            // are shown. If it fails, the form is never opened.
+            if (!AddressProtectionLogin(booking.Patient.AddressProtection, booking.Patient.ActorID, AuditTable.Patient, AuditType.Select, AuditEvent.PatientAddressProtectionLog_View, string.Format("PatientID {0} appointment info with code 6/7", booking.Patient.ActorID)))
+                return;
+
+            frmBooking f = new frmBooking(this, arrBookings, workinghours);
+
+            // Appointments are refreshed after any result except Cancel.
+            if (DialogResult.Cancel != f.ShowDialog(parentForm))
+            {
+                RefreshAppointments(parentForm);
+            }
+        }
+
+        public void OpenTreatment(Treatment treatment)
+        {
+            new TreatmentUI(this, treatment).DisplayDialog();
+        }
+
+        public Resources resources
+        {
+            get
+            {
+                // Reading this property while it is unset runs Planner_Changed, which is expected
+                // to assign _resources.
+                if (_resources == null)
+                    Planner_Changed();
+                return _resources;
+            }
+            set
+            {
+                _resources = value;
+            }
+        }
+
+    }
+}

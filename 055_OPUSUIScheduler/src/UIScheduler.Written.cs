@@ -1,0 +1,174 @@
+// Written from its callers: the free-time check's result (UIScheduler.11 IsTimeSlotFreeForBooking and its
+// booking, preblock and working-hour checks; the searches of UIScheduler.8/.9/.13) and the working-hour and
+// preblock checks that IsTimeSlotFreeForBooking and SearchFreeBlockOneEmployee call, which stand nowhere. They read
+// the WorkPeriod and Preblock tables of 022's GetDataForSearchFreeBooking (PeriodStart/PeriodEnd, Start/End,
+// Employee_ID, Resource_ID, IsBlocking) as UIScheduler.11's booking check reads its Booking table.
+using System;
+using System.Data;
+
+namespace OPUS.UI.Scheduler
+{
+    public partial class UIScheduler
+    {
+        public class TimeSlotIsFreeItem
+        {
+            /// <summary>The whole slot may be booked.</summary>
+            public bool TimeSlotOK { get; set; }
+            /// <summary>Where a search goes on when the slot is not free.</summary>
+            public DateTime TimeSlotSearchDate { get; set; }
+
+            public bool BookingChecked { get; set; }
+            public bool BookingOK { get; set; }
+            public DateTime BookingSearchDate { get; set; }
+            public bool EmployeeFullyBooked { get; set; }
+            public bool EmployeeOccupied { get; set; }
+            public bool ResourceFullyBooked { get; set; }
+            public bool ResourceOccupied { get; set; }
+        }
+    
+        /// <summary>
+        /// The slot lies inside one working period (WorkPeriod row) of its employee, on its resource where both
+        /// name one. When it does not, TimeSlotOK is false and TimeSlotSearchDate tells where a search goes on:
+        /// forward the start of the next working period of the employee, backward the latest start that ends
+        /// with an earlier one (the slot's own end when there is none).
+        /// </summary>
+        private TimeSlotIsFreeItem IsTimeSlotWithInAScheduledPeriod(bool searchForward, TimeSlotIsFreeItem timeslotIsFreeItem, TimeSlot timeslot, DataSet ds, bool recall = false)
+        {
+            if (ds == null || !ds.Tables.Contains("WorkPeriod"))
+            {
+                timeslotIsFreeItem.TimeSlotOK = false;
+                timeslotIsFreeItem.TimeSlotSearchDate = searchForward ? timeslot.EndDate : timeslot.Date.AddMinutes(-timeslot.Duration);
+                return timeslotIsFreeItem;
+            }
+            DataTable workPeriods = ds.Tables["WorkPeriod"];
+            int resourceID = timeslot.Resource != null ? timeslot.Resource.ID : 0;
+            DateTime next = DateTime.MaxValue;
+            DateTime previous = DateTime.MinValue;
+            foreach (DataRow dr in workPeriods.Rows)
+            {
+                if (dr["Employee_ID"] is DBNull || (int)dr["Employee_ID"] != timeslot.RespEmployeeID)
+                    continue;
+                if (resourceID != 0 && workPeriods.Columns.Contains("Resource_ID") && !(dr["Resource_ID"] is DBNull) && (int)dr["Resource_ID"] != resourceID)
+                    continue;
+                if (recall && workPeriods.Columns.Contains("AcceptRecall") && !(dr["AcceptRecall"] is DBNull) && !(bool)dr["AcceptRecall"])
+                    continue;
+                DateTime start = (DateTime)dr["PeriodStart"];
+                DateTime end = (DateTime)dr["PeriodEnd"];
+                if (start <= timeslot.Date && end >= timeslot.EndDate)
+                {
+                    return timeslotIsFreeItem;
+                }
+                if (start > timeslot.Date && start < next)
+                    next = start;
+                if (end < timeslot.EndDate && end > previous)
+                    previous = end;
+            }
+            timeslotIsFreeItem.TimeSlotOK = false;
+            if (searchForward)
+                timeslotIsFreeItem.TimeSlotSearchDate = next != DateTime.MaxValue ? next : timeslot.EndDate;
+            else
+                timeslotIsFreeItem.TimeSlotSearchDate = previous != DateTime.MinValue ? previous.AddMinutes(-timeslot.Duration) : timeslot.Date.AddMinutes(-timeslot.Duration);
+            return timeslotIsFreeItem;
+        }
+
+        /// <summary>
+        /// A blocking preblock (Preblock row, IsBlocking) of the slot's employee or resource that overlaps the
+        /// slot makes it not free; the search goes on at the preblock's end (forward) or before its start
+        /// (backward). With fullValidation a non-blocking preblock that lists booking categories
+        /// (lnkPreblockBookingCategory) also keeps out a booking whose category it does not list.
+        /// </summary>
+        private TimeSlotIsFreeItem IsTimeSlotFreeForBookingPreblockCheck(bool searchForward, TimeSlotIsFreeItem timeslotIsFreeItem, TimeSlot timeslot, DataSet ds, bool fullValidation)
+        {
+            if (ds == null || !ds.Tables.Contains("Preblock"))
+                return timeslotIsFreeItem;
+            int resourceID = timeslot.Resource != null ? timeslot.Resource.ID : 0;
+            string category = timeslot is Booking ? ((Booking)timeslot).BookingCategoryGUID : null;
+            foreach (DataRow dr in ds.Tables["Preblock"].Rows)
+            {
+                bool employee = !(dr["Employee_ID"] is DBNull) && (int)dr["Employee_ID"] == timeslot.RespEmployeeID;
+                bool resource = resourceID != 0 && !(dr["Resource_ID"] is DBNull) && (int)dr["Resource_ID"] == resourceID;
+                if (!employee && !resource)
+                    continue;
+                DateTime start = (DateTime)dr["Start"];
+                DateTime end = (DateTime)dr["End"];
+                // Half-open, as TimeSlot.Contains: a preblock that only touches the slot does not overlap it.
+                if (start >= timeslot.EndDate || end <= timeslot.Date)
+                    continue;
+                bool blocks = !(dr["IsBlocking"] is DBNull) && (bool)dr["IsBlocking"];
+                if (!blocks && fullValidation && !string.IsNullOrEmpty(category) && ds.Tables.Contains("lnkPreblockBookingCategory"))
+                {
+                    DataRow[] links = ds.Tables["lnkPreblockBookingCategory"].Select("Preblock_ID = " + dr["PreblockID"]);
+                    if (links.Length > 0)
+                    {
+                        blocks = true;
+                        foreach (DataRow link in links)
+                        {
+                            if (string.Equals(link["BookingCategory_GUID"].ToString(), category, StringComparison.OrdinalIgnoreCase))
+                                blocks = false;
+                        }
+                    }
+                }
+                if (blocks)
+                {
+                    timeslotIsFreeItem.TimeSlotOK = false;
+                    timeslotIsFreeItem.TimeSlotSearchDate = searchForward ? end : start.AddMinutes(-timeslot.Duration);
+                    return timeslotIsFreeItem;
+                }
+            }
+            return timeslotIsFreeItem;
+        }
+    
+        /// <summary>
+        /// Saves the changed rows of a booking set (bookings, their periods and treatments) through the scheduler
+        /// service, as SaveWorkingHourDynamic saves working hours: the added rows give way to the saved rows that
+        /// the service hands back (with their new IDs), and the row states are accepted when acceptChanges is set.
+        /// </summary>
+        internal void SaveBookingDynamic(DataSet dsBooking, bool acceptChanges)
+        {
+            DataSet dsBookingChanges = dsBooking.GetChanges();
+            if (dsBookingChanges != null)
+            {
+                DataSet dsSaved = OPUS.Global.OpusGlobal.Instance().SchedulerWebService.SaveBookingDynamic(dsBookingChanges);
+                foreach (DataTable table in dsBooking.Tables)
+                {
+                    foreach (DataRow dr in table.Select("", "", DataViewRowState.Added))
+                        table.Rows.Remove(dr);
+                }
+                dsBooking.Merge(dsSaved ?? dsBookingChanges, false);
+            }
+            if (acceptChanges)
+                dsBooking.AcceptChanges();
+        }
+    
+        /// <summary>
+        /// The IDs of the planner's resources, separated by comma, as the scheduler service takes them (work periods,
+        /// preblocks, bookings and notes of these resources). Virtual resources (employee columns) have no resource row
+        /// and are left out, as CountResources(false) leaves them out.
+        /// </summary>
+        internal string GetResourceConcatString()
+        {
+            string resp = "";
+            string sep = "";
+            if (_resources == null)
+                return resp;
+            for (int i = 0; i < _resources.Count; i++)
+            {
+                Resource resource = _resources[i];
+                if (resource == null || resource.Virtual)
+                    continue;
+                resp = resp + sep + resource.ID;
+                sep = ",";
+            }
+            return resp;
+        }
+    
+        /// <summary>
+        /// OpusGlobal's employees were read anew (the constructor subscribes to EmployeesRefreshed): the employees
+        /// this facade keeps are dropped, so that they are read again when next asked for.
+        /// </summary>
+        private void EmployeesRefreshed(object sender, EventArgs e)
+        {
+            _employess = null;
+        }
+    }
+}

@@ -1,0 +1,148 @@
+using System;
+using System.Data;
+using System.Drawing;
+using System.Reflection;
+using System.Runtime.Serialization;
+using System.Windows.Forms;
+using OPUS.UI.Scheduler;
+using Xunit;
+
+namespace UIScheduler.Tests
+{
+    public class SchedulerRuleTests
+    {
+        const int Employee = 5;
+
+        // The free-time check reads only the data set it is given, so the facade is made without its constructor
+        // (which reads the planner settings from the server).
+        static OPUS.UI.Scheduler.UIScheduler NewFacade()
+        {
+            return (OPUS.UI.Scheduler.UIScheduler)FormatterServices.GetUninitializedObject(typeof(OPUS.UI.Scheduler.UIScheduler));
+        }
+
+        static Booking NewBooking(DateTime start, int duration)
+        {
+            Booking b = new Booking(null, null, 0, Employee, 1, start.Hour, start.Minute, duration, "", "", "", "", Color.White, true, "");
+            b.Date = start;
+            return b;
+        }
+
+        // The data set of 022's GetDataForSearchFreeBooking: booked periods, working periods and preblocks.
+        static DataSet NewSearchData()
+        {
+            DataSet ds = new DataSet();
+            DataTable booking = ds.Tables.Add("Booking");
+            booking.Columns.Add("PeriodStart", typeof(DateTime));
+            booking.Columns.Add("PeriodEnd", typeof(DateTime));
+            booking.Columns.Add("Employee_ID", typeof(int));
+            booking.Columns.Add("Resource_ID", typeof(int));
+            booking.Columns.Add("IsAvailable", typeof(bool));
+            booking.Columns.Add("ValidFor", typeof(short));
+            DataTable work = ds.Tables.Add("WorkPeriod");
+            work.Columns.Add("PeriodStart", typeof(DateTime));
+            work.Columns.Add("PeriodEnd", typeof(DateTime));
+            work.Columns.Add("Employee_ID", typeof(int));
+            work.Columns.Add("Resource_ID", typeof(int));
+            DataTable preblock = ds.Tables.Add("Preblock");
+            preblock.Columns.Add("PreblockID", typeof(int));
+            preblock.Columns.Add("Start", typeof(DateTime));
+            preblock.Columns.Add("End", typeof(DateTime));
+            preblock.Columns.Add("Employee_ID", typeof(int));
+            preblock.Columns.Add("Resource_ID", typeof(int));
+            preblock.Columns.Add("IsBlocking", typeof(bool));
+            return ds;
+        }
+
+        static readonly DateTime Day = new DateTime(2026, 3, 4);
+
+        static OPUS.UI.Scheduler.UIScheduler.TimeSlotIsFreeItem Check(DataSet ds, Booking slot)
+        {
+            OPUS.UI.Scheduler.UIScheduler.TimeSlotIsFreeItem item = new OPUS.UI.Scheduler.UIScheduler.TimeSlotIsFreeItem();
+            item.TimeSlotOK = true;
+            item.TimeSlotSearchDate = slot.Date;
+            return NewFacade().IsTimeSlotFreeForBooking(item, true, ds, slot, 1, 1, false, false);
+        }
+
+        // A slot inside the employee's working period with no booking over it is free; a booking of the same
+        // employee over part of it makes it not free, and the search goes on at the first free minute after it,
+        // or at the slot's end when no minute of it is free.
+        [Fact]
+        public void FreePeriodSearchOverGivenBookingsAndWorkPeriods()
+        {
+            DataSet ds = NewSearchData();
+            ds.Tables["WorkPeriod"].Rows.Add(Day.AddHours(8), Day.AddHours(16), Employee, DBNull.Value);
+
+            var free = Check(ds, NewBooking(Day.AddHours(10), 30));
+            Assert.True(free.BookingOK);
+            Assert.True(free.TimeSlotOK);
+
+            ds.Tables["Booking"].Rows.Add(Day.AddHours(9).AddMinutes(50), Day.AddHours(10).AddMinutes(10), Employee, DBNull.Value, true, DBNull.Value);
+            var partly = Check(ds, NewBooking(Day.AddHours(10), 30));
+            Assert.False(partly.BookingOK);
+            Assert.True(partly.EmployeeFullyBooked);
+            Assert.Equal(Day.AddHours(10).AddMinutes(10), partly.BookingSearchDate);
+
+            ds.Tables["Booking"].Rows.Add(Day.AddHours(10).AddMinutes(10), Day.AddHours(11), Employee, DBNull.Value, true, DBNull.Value);
+            var full = Check(ds, NewBooking(Day.AddHours(10), 30));
+            Assert.False(full.BookingOK);
+            Assert.Equal(Day.AddHours(10).AddMinutes(30), full.BookingSearchDate);
+
+            // Another employee's booking does not take the slot; a slot outside the working period is not free,
+            // and the search goes on at the start of the next working period.
+            var other = NewBooking(Day.AddHours(10), 30);
+            other.RespEmployeeID = Employee + 1;
+            ds.Tables["WorkPeriod"].Rows.Add(Day.AddHours(8), Day.AddHours(16), Employee + 1, DBNull.Value);
+            Assert.True(Check(ds, other).BookingOK);
+
+            ds.Tables["WorkPeriod"].Rows.Add(Day.AddDays(1).AddHours(8), Day.AddDays(1).AddHours(16), Employee, DBNull.Value);
+            var evening = Check(ds, NewBooking(Day.AddHours(17), 30));
+            Assert.False(evening.TimeSlotOK);
+            Assert.Equal(Day.AddDays(1).AddHours(8), evening.TimeSlotSearchDate);
+        }
+
+        static bool CheckDate(frmRepeatBooking form, DateTime date)
+        {
+            MethodInfo m = typeof(frmRepeatBooking).GetMethod("CheckDate", BindingFlags.Instance | BindingFlags.NonPublic);
+            return (bool)m.Invoke(form, new object[] { date });
+        }
+
+        static void SetField(object o, string name, object value)
+        {
+            o.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).SetValue(o, value);
+        }
+
+        static CheckBox Box(frmRepeatBooking form, string name)
+        {
+            return (CheckBox)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
+        }
+
+        // A repetition falls on a checked weekday after the repeated booking's own day, and not past the chosen
+        // number of occurrences or the end date.
+        [Fact]
+        public void RepeatBookingDates()
+        {
+            DateTime start = new DateTime(2026, 3, 4, 10, 0, 0); // a Wednesday
+            Booking booking = NewBooking(start, 30);
+            using (frmRepeatBooking form = new frmRepeatBooking(null, NewFacade(), booking))
+            {
+                // The booking's own weekday is checked at the start; Monday is added.
+                Assert.True(Box(form, "opusCheckBox3").Checked);
+                Box(form, "opusCheckBox1").Checked = true;
+                SetField(form, "maxRecur", 3);
+                SetField(form, "maxDate", DateTime.MaxValue);
+
+                Assert.False(CheckDate(form, start));                 // the booking's own day
+                Assert.False(CheckDate(form, start.AddDays(-2)));     // the Monday before it
+                Assert.False(CheckDate(form, start.AddDays(1)));      // Thursday: not checked
+                Assert.True(CheckDate(form, start.AddDays(5)));       // next Monday
+                Assert.True(CheckDate(form, start.AddDays(7)));       // next Wednesday
+
+                SetField(form, "maxDate", start.AddDays(6));
+                Assert.False(CheckDate(form, start.AddDays(7)));      // past the end date
+                SetField(form, "maxDate", DateTime.MaxValue);
+                SetField(form, "recur", 3);
+                Assert.False(CheckDate(form, start.AddDays(7)));      // the occurrences are made
+            }
+        }
+    }
+}
