@@ -252,7 +252,10 @@ namespace OPUS.Main
         /// DisplayClinicInBooking at 48 without a clash.
         /// </summary>
         V8Setting47,
-        DisplayClinicInBooking = 48
+        DisplayClinicInBooking = 48,
+        // 055's booking search: the planner books by provider only (the search then offers the chosen provider and
+        // the resources of the same clinic). The value is new: no SQL or seed data of the first commit names it.
+        BookingModeProvider = 49
     }
 
     [Serializable]

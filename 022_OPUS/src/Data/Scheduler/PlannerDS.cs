@@ -42,7 +42,7 @@ namespace OPUS.Data.Scheduler
                 Columns.Add("EndTime", typeof(DateTime));
                 Columns.Add("ShowEmpHours", typeof(bool));
                 Columns.Add("ShowWhenEmpWorks", typeof(bool));
-                Columns.Add("ShowEmployeeResource", typeof(bool));
+                Columns.Add("ShowEmployeeResource", typeof(byte));
                 Columns.Add("ShowWeekDay", typeof(short));
                 Columns.Add("Colour", typeof(int));
                 Columns.Add("BGColour", typeof(int));
@@ -173,9 +173,9 @@ namespace OPUS.Data.Scheduler
                 set { this["ShowWhenEmpWorks"] = value; }
             }
 
-            public bool ShowEmployeeResource
+            public byte ShowEmployeeResource
             {
-                get { return (bool)this["ShowEmployeeResource"]; }
+                get { return (byte)this["ShowEmployeeResource"]; }
                 set { this["ShowEmployeeResource"] = value; }
             }
 
@@ -231,6 +231,16 @@ namespace OPUS.Data.Scheduler
             {
                 get { return (bool)this["FontItalic"]; }
                 set { this["FontItalic"] = value; }
+            }
+
+            // 055's UIScheduler reads the planner's resources: the lnkPlannerResource rows of this planner.
+            public lnkPlannerResourceRow[] GetlnkPlannerResourceRows()
+            {
+                DataRow[] rows = ((PlannerDS)Table.DataSet).lnkPlannerResource.Select("Planner_ID = " + PlannerID);
+                lnkPlannerResourceRow[] result = new lnkPlannerResourceRow[rows.Length];
+                for (int i = 0; i < rows.Length; i++)
+                    result[i] = (lnkPlannerResourceRow)rows[i];
+                return result;
             }
         }
 

@@ -73,7 +73,7 @@ namespace OPUS.DataAccess.Scheduler
             parameters.Add(new SqlParameter("@RowHeight", SqlDbType.TinyInt, 1, "RowHeight"));
             parameters.Add(new SqlParameter("@ShowEmpHours", SqlDbType.Bit, 1, "ShowEmpHours"));
             parameters.Add(new SqlParameter("@ShowWhenEmpWorks", SqlDbType.Bit, 1, "ShowWhenEmpWorks"));
-            parameters.Add(new SqlParameter("@ShowEmployeeResource", SqlDbType.Bit, 1, "ShowEmployeeResource"));
+            parameters.Add(new SqlParameter("@ShowEmployeeResource", SqlDbType.TinyInt, 1, "ShowEmployeeResource"));
             parameters.Add(new SqlParameter("@ShowWeekDay", SqlDbType.SmallInt, 2, "ShowWeekDay"));
             parameters.Add(new SqlParameter("@Colour", SqlDbType.Int, 4, "Colour"));
             parameters.Add(new SqlParameter("@BGColour", SqlDbType.Int, 4, "BGColour"));
