@@ -102,3 +102,14 @@ namespace OPUS.UI.Scheduler
         ctdMoney = 4
     }
 }
+
+namespace OPUS.UI.Scheduler
+{
+    // The booking search's day steps, passed as the search direction (UIScheduler.9 reads 0 as backward and 1 as
+    // forward): frmSearchBooking's previous-day button passes Day, its next-day button NextDay.
+    public enum eSearch : byte
+    {
+        Day = 0,
+        NextDay = 1
+    }
+}

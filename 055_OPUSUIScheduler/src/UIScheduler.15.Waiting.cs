@@ -25,7 +25,6 @@
 //   public DataSet OpenBookRecall(  --  CS0246: The type or namespace name 'frmBookRecall' could not be found
 //   internal void OpenBooking(Form parentForm, Booking selectedBooking, TimeSlots workinghours  --  CS0246: The type or namespace name 'frmAppointments' could not be found
 //   public void OpenTreatment(Treatment treatment)  --  CS0246: The type or namespace name 'TreatmentUI' could not be found
-//   public Resources resources  --  CS0103: The name 'Planner_Changed' does not exist in the current context
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -412,22 +411,6 @@ namespace OPUS.UI.Scheduler
         public void OpenTreatment(Treatment treatment)
         {
             new TreatmentUI(this, treatment).DisplayDialog();
-        }
-
-        public Resources resources
-        {
-            get
-            {
-                // Reading this property while it is unset runs Planner_Changed, which is expected
-                // to assign _resources.
-                if (_resources == null)
-                    Planner_Changed();
-                return _resources;
-            }
-            set
-            {
-                _resources = value;
-            }
         }
 
     }

@@ -238,6 +238,21 @@ namespace OPUS.UI.Scheduler
             }
         }
 
+        public Resources resources
+        {
+            get
+            {
+                // Reading this property while it is unset runs Planner_Changed, which is expected
+                // to assign _resources.
+                if (_resources == null)
+                    Planner_Changed();
+                return _resources;
+            }
+            set
+            {
+                _resources = value;
+            }
+        }
 
         /// <summary>
         /// Unit time for planner.

@@ -2,7 +2,6 @@
 // Moved unchanged from UIScheduler.3.2.cs; each member with its first error:
 //   internal TimeSlots ConvertDataToWorkingHours(DataSet dsTempWorkPeriod, Columns columns, bo  --  CS0246: The type or namespace name 'frmScheduler' could not be found
 //   internal TimeSlots ConvertDataToPreblocks(DataSet dsPreblock, bool renewData, bool repopul  --  CS0246: The type or namespace name 'frmScheduler' could not be found
-//   internal TimeSlots ConvertDataSearchEmptyToTimeSlots(DataSet ds)  --  CS0103: The name 'resources' does not exist in the current context
 using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
@@ -436,51 +435,6 @@ namespace OPUS.UI.Scheduler
 			}
 			return preblocks;
 		}
-
-        //-------------------------------------------------------------
-        internal TimeSlots ConvertDataSearchEmptyToTimeSlots(DataSet ds)
-        {
-            TimeSlots timeSlots = new TimeSlots();
-            if (ds != null && ds.Tables["EmptyBlocks"].Rows.Count > 0)
-            {
-                // The IDs restart at 1 on every call and are unique only within the returned
-                // collection.
-                int id = 1;
-                foreach (DataRow dataRow in ds.Tables["EmptyBlocks"].Rows)
-                {
-                    DateTime periodStart = (DateTime)dataRow["PeriodStart"];
-                    DateTime periodEnd = (DateTime)dataRow["PeriodEnd"];
-                    FreeSlot freeSlot = new FreeSlot(periodStart, periodEnd, new Color());
-                    freeSlot.RespEmployeeID = (int)dataRow["Employee_ID"];
-                    freeSlot.ID = id;
-                    // When the resource row is not found, the slot keeps a default Resource
-                    // instead of null.
-                    Resource resource = new Resource();
-                    DataRow[] _drResourceRow = dsResourceList.Tables["Resource"].Select("ResourceID = " + dataRow["Resource_ID"]);
-                    if (_drResourceRow.Length > 0)
-                    {
-                        DataRow row = _drResourceRow[0];
-                        resource = resources[row["ResourceName"].ToString()];
-                        // When a resource has no column, a standalone Resource is built from its
-                        // row.
-                        if (resource == null)
-                        {
-                            string description = "";
-                            if (row["Description"] != DBNull.Value)
-                            {
-                                description = row["Description"].ToString();
-                            }
-                            resource = new Resource((int)row["ResourceID"], row["ResourceName"].ToString(), row["ResourceName"].ToString(), row["ResourceName"].ToString(), description);
-                        }
-                    }
-                    freeSlot.Resource = resource;
-
-                    timeSlots.Add(freeSlot);
-                    id++;
-                }
-            }
-            return timeSlots;
-        }
 
     }
 }

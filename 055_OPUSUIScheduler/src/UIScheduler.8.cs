@@ -28,6 +28,209 @@ namespace OPUS.UI.Scheduler
 
 
 
+    /// <summary>
+    /// Foelgende resourcer skal med
+    /// 1. Cellens egne resurser - alle
+    /// 2. Partytype fra Planner
+    /// </summary>
+    internal void Planner_Changed()
+    {
+      // Rebuilds the resource list from scratch. The virtual personal resource with ID 0 always
+      // comes first.
+      _dsResourceList = null;
+
+      resources = new Resources();
+
+      // Opprette en "fake" resource som skal vaere personlig resource.
+      Resource r = new Resource(0, "Personal", OpusGlobal.Instance().ActiveEmployee.FirstName, OpusGlobal.Instance().ActiveEmployee.FirstName, "The active employees personal resource");
+      r.Virtual = true;
+      r.OwnerID = OpusGlobal.Instance().ActiveEmployee.ActorID;
+      resources.Add(r.Name, r);
+
+      if (dsPlanner != null)
+      {
+        // Picks the planner row for plannerID. When no row matches, only the personal resource and
+        // the owner map are built.
+        DataRow[] rows = dsPlanner.Planner.Select("PlannerID = " + plannerID.ToString());
+
+        if (rows.Length > 0)
+        {
+          drPlanner = (PlannerDS.PlannerRow)rows[0];
+        }
+        else
+        {
+          drPlanner = null;
+        }
+
+        if (drPlanner != null)
+        {
+          PlannerDS.lnkPlannerResourceRow[] drRows = drPlanner.GetlnkPlannerResourceRows();
+          if (drRows != null)
+          {
+            foreach (PlannerDS.lnkPlannerResourceRow drLink in drRows)
+            {
+              bool exists = false;
+
+              if (resources != null)
+              {
+                foreach (Resource exRes in resources.AllValues)
+                {
+                  // Duplicate checks skip virtual resources, so a real resource with ID 0 is not
+                  // taken for the personal one.
+                  if (!exRes.Virtual && exRes.ID == drLink.Resource_ID)
+                  {
+                    exists = true;
+                  }
+                }
+              }
+
+              if (!exists)
+              {
+                string desc = "";
+
+                if (!drLink.IsDescriptionNull())
+                {
+                  desc = drLink.Description.ToString();
+                }
+
+                r = new Resource(
+                  drLink.Resource_ID,
+                  drLink.ResourceName.ToString(),
+                  drLink.ResourceName.ToString(),
+                  drLink.ResourceName.ToString(),
+                  desc
+                );
+                // Resources are keyed by name. Two resources sharing a name would collide in the
+                // collection.
+                resources.Add(r.Name, r);
+              }
+            }
+          }
+
+          // Legger til den aktive brukerens egen resource?
+          DataSet dsResEmp = OpusGlobal.Instance().SchedulerWebService.GetEmployeeResourceByEmployeeID(OpusGlobal.Instance().ActiveEmployee.ActorID);
+
+          // ShowEmployeeResource is a bit mask. Bit 1 uses the employee's resources. Bit 2 alone
+          // uses the business's resources, still read from the lnkEmployeeResource table. Bit 4
+          // adds the BusinessResources table below.
+          if ((drPlanner.ShowEmployeeResource & 3) > 0)
+          {
+            DataSet dsEmpBusRes;
+
+            if ((drPlanner.ShowEmployeeResource & 1) > 0)
+            {
+              dsEmpBusRes = dsResEmp;
+            }
+            else
+            {
+              dsEmpBusRes = OpusGlobal.Instance().SchedulerWebService.GetBusinessResourceByBusinessID(OpusGlobal.Instance().ActiveBusiness.ActorID);
+            }
+
+            if (dsEmpBusRes != null)
+            {
+              foreach (DataRow empBusResRow in dsEmpBusRes.Tables["lnkEmployeeResource"].Rows)
+              {
+                bool exists = false;
+
+                if (resources != null)
+                {
+                  foreach (Resource emRes in resources.AllValues)
+                  {
+                    if (!emRes.Virtual && emRes.ID == (int)empBusResRow["Resource_ID"])
+                    {
+                      exists = true;
+                    }
+                  }
+                }
+
+                if (!exists)
+                {
+                  string desc = "";
+                  if (empBusResRow["Description"] != DBNull.Value)
+                  {
+                    desc = empBusResRow["Description"].ToString();
+                  }
+                  r = new Resource((int)empBusResRow["Resource_ID"], empBusResRow["ResourceName"].ToString(), empBusResRow["ResourceName"].ToString(), empBusResRow["ResourceName"].ToString(), desc);
+                  r.ResourceType = int.Parse(empBusResRow["ResourceType"].ToString());
+                  // ResourceTypeID is read only when ResourceType is above 1.
+                  if (r.ResourceType > 1)
+                  {
+                    r.ResourceTypeID = int.Parse(empBusResRow["ResourceTypeID"].ToString());
+                  }
+
+                  resources.Add(r.Name, r);
+                }
+              }
+            }
+          }
+
+          if ((drPlanner.ShowEmployeeResource & 4) > 0)
+          {
+            DataSet dsBusRes = OpusGlobal.Instance().SchedulerWebService.GetBusinessResourceByBusinessID(OpusGlobal.Instance().ActiveBusiness.ActorID);
+            if (dsBusRes != null)
+            {
+              foreach (DataRow row in dsBusRes.Tables["BusinessResources"].Rows)
+              {
+                bool needsAdd = true;
+
+                // This duplicate check also compares against the virtual resource, unlike the
+                // earlier checks.
+                foreach (Resource res in resources.AllValues)
+                {
+                  if (int.Parse(row["ResourceID"].ToString()) == res.ID)
+                  {
+                    needsAdd = false;
+                  }
+                }
+
+                if (needsAdd)
+                {
+                  string desc = "";
+                  if (row["Description"] != DBNull.Value)
+                  {
+                    desc = row["Description"].ToString();
+                  }
+                  r = new Resource((int)row["ResourceID"], row["ResourceName"].ToString(), row["ResourceName"].ToString(), row["ResourceName"].ToString(), desc);
+                  r.ResourceType = 2;
+                  r.ResourceTypeID = int.Parse(row["ResourceTypeID"].ToString());
+                  resources.Add(r.Name, r);
+                }
+              }
+            }
+          }
+
+          // Every real resource linked to the active employee is owned by that employee and is
+          // flagged as one they work at. This applies even when the resource came from the planner
+          // or the business.
+          foreach (DataRow row in dsResEmp.Tables["lnkEmployeeResource"].Rows)
+          {
+            foreach (Resource res in resources.AllValues)
+            {
+              if (!res.Virtual && res.ID == (int)row["Resource_ID"])
+              {
+                // Vi må sette eieren til aktiv employee fordi det kan fort være at aktiv employee ikke jobber ved den Cellens resource.
+                res.OwnerID = OpusGlobal.Instance().ActiveEmployee.ActorID;
+
+                res.ActiveEmployeeWorksAtResource = true;
+              }
+            }
+          }
+        }
+      }
+
+      //Look for owner of resources
+      DataSet ds = OpusGlobal.Instance().SchedulerWebService.GetEmployeeResourceList();
+      // Maps each resource to its employee from the list. A later row for the same resource
+      // replaces an earlier one.
+      ResourcePrimaryOwnerByID = new Dictionary<int, int>();
+      if (ds?.Tables["EmployeeResourceList"] != null)
+      {
+        foreach (DataRow row in ds.Tables["EmployeeResourceList"].Rows)
+        {
+          ResourcePrimaryOwnerByID[(int)row["Resource_ID"]] = (int)row["Employee_ID"];
+        }
+      }
+    }
 
     /// <summary>
     /// Copies a booking category's colour, availability, customer demand and validity onto the
