@@ -6,6 +6,8 @@ namespace OPUS.Main
     public enum Entity
     {
         None = 0,
+        // 055's list dialog gives its OK and Cancel buttons no entity ("not applicable").
+        NA = None,
         Register_Enterprises_Patients = 1,
         Add_Customers = 2,
         Journal_Health = 3,

@@ -146,6 +146,8 @@ namespace OPUS.Main
         NO = Norway,
         UK = UnitedKingdom,
         FI = Finland,
+        // 055's appointment card reads Denmark by its short name.
+        DK = Denmark,
         // India and Russia (049's Application.Utg1 gives them codes 8 and 9): no value in the first commit, new bits
         // that no OpusBuild flag uses.
         IN = 0x800000,
@@ -319,6 +321,8 @@ namespace OPUS.Main
         NotSet = 0,
         Read = 1,
         Create = 2,
+        // 055's resource window asks for the right to add (create) resources.
+        Add = Create,
         Modify = 4,
         Delete = 8,
         View = 16,

@@ -255,7 +255,35 @@ namespace OPUS.Main
         DisplayClinicInBooking = 48,
         // 055's booking search: the planner books by provider only (the search then offers the chosen provider and
         // the resources of the same clinic). The value is new: no SQL or seed data of the first commit names it.
-        BookingModeProvider = 49
+        BookingModeProvider = 49,
+        // The short names of 055's scheduler settings form (frmSchedulerSetting) and the grid, for the settings above
+        // in the same order (show in booking, its order, moved appointments, week button, icons, call centre ...).
+        shwPatientNo = DisplayPatientNumberInBooking,
+        shwBirthDate = DisplayDateOfBirthInBooking,
+        shwEmployeeNo = DisplayEmployeeNumberInBooking,
+        shwClinic = DisplayClinicInBooking,
+        PosName = DisplayOrderOfPatientNameInBooking,
+        PosPatientNo = DisplayOrderOfPatientNumberInBooking,
+        PosBirthDate = DisplayOrderOfDateOfBirthInBooking,
+        PosEmployeeNo = DisplayOrderOfEmployeeNumberInBooking,
+        RegMoved = RecordEntryForMovedAppmt,
+        RegMovedFee = RecordFeeWhenMovingAppmt,
+        ShowMoved = ShowMovedAppmt,
+        WarningOutside = WarningIfAppmtIsOutsideOfPresentView,
+        MaxBookings = MaxNoOfPatientAtSameAppmt,
+        AutoApp = AutomaticallyActivate,
+        WeekScope = DaysToDisplayOnWeekButton,
+        MaxProvider = MaxNoOfBookingsToProvider,
+        WeekButton = ShowWeekButton,
+        ShowPersonalbooking = ShowPersonalBookings,
+        SchShowIcons = ShowIcons,
+        AddToWaitingListAtCancel = AddToWaitinglistAtCancel,
+        ShowGreyTime = GreyMark,
+        UpdateScheduler = UpdateSchedulerWhenActivated,
+        ShowPersonalAppointmentTexts = ShowOnlyPersonalAppointmentTexts,
+        Callcenter = Callcenterfunction,
+        autoUpdateScheduler = AutomaticallyUpdateScheduler,
+        autoUpdateIntervalScheduler = AutomaticallyUpdateSchedulerInterval
     }
 
     [Serializable]
