@@ -805,9 +805,9 @@ namespace OPUS.UI.Scheduler
 
                 this.chkAutoUpdateScheduler.Text = Properties.Resources.frmSchedulerSetting_chkAutoUpdateScheduler_Text;
                 this.chkCallcenter.Text = Properties.Resources.frmSchedulerSetting_chkCallcenter_Text;
-                this.opusLabel1.Text = Resources.frmSchedulerSetting_minutes;
+                this.opusLabel1.Text = Properties.Resources.frmSchedulerSetting_minutes;
 
-                this.toolTip.SetToolTip(chkCallcenter, Resources.frmSchedulerSetting_chkCallcenter_ToolTip);
+                this.toolTip.SetToolTip(chkCallcenter, Properties.Resources.frmSchedulerSetting_chkCallcenter_ToolTip);
 			} catch (Exception e) {
 				Trace.WriteLine("Exception: " + e.Message);
 			}
@@ -1020,7 +1020,7 @@ namespace OPUS.UI.Scheduler
             short.TryParse(txtAutoUpdateSchedulerInterval.Text, out interval);
             if (interval == 0)
             {
-                UserMessage.ShowError(Resources.frmSchedulerSetting_WarningAutoUpdateInterval);
+                UserMessage.ShowError(Properties.Resources.frmSchedulerSetting_WarningAutoUpdateInterval);
                 txtAutoUpdateSchedulerInterval.Text = _autoUpdateInterval.ToString();
             }
             else

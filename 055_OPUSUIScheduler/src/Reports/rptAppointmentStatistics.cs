@@ -158,9 +158,9 @@ namespace OPUS.UI.Scheduler.Reports
 					arlabl.Text = list[i].HeaderText;
 					// Total column captions are bolded by comparing them with the resource texts.
 					// This only matches when the header text equals these resources exactly.
-					if (arlabl.Text == Resources.frmAppointmentStatistics_SumPriCliNotMet ||
-						arlabl.Text == Resources.frmAppointmentStatistics_SumPriCli ||
-						arlabl.Text == Resources.frmAppointmentStatistics_NumOfFinPriCli)
+					if (arlabl.Text == Properties.Resources.frmAppointmentStatistics_SumPriCliNotMet ||
+						arlabl.Text == Properties.Resources.frmAppointmentStatistics_SumPriCli ||
+						arlabl.Text == Properties.Resources.frmAppointmentStatistics_NumOfFinPriCli)
 					{
 						arlabl.Style = @"font-weight: bold;";
 					}
@@ -338,7 +338,7 @@ namespace OPUS.UI.Scheduler.Reports
 				TextBox arBolTextBox = (TextBox)det.Controls[0];
 				// A row whose first cell equals this total text is printed bold across all its
 				// cells.
-				if (arBolTextBox.Text == Resources.frmWaitingListStatistics_uGridSelection1_Tot)
+				if (arBolTextBox.Text == Properties.Resources.frmWaitingListStatistics_uGridSelection1_Tot)
 				{
 					foreach (ARControl detailControl in det.Controls)
 					{

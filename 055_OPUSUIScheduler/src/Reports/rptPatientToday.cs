@@ -1149,33 +1149,33 @@ namespace OPUS.UI.Scheduler.Reports
         #region Översättning
         private void Translate()
         {
-            this.arlblTime.Text = Resources.rptPatientToday_arlblTime_Text;
-            this.arlblPeriod.Text = Resources.rptPatientToday_arlblPeriod_Text;
-            this.arlblResource.Text = Resources.rptPatientToday_arlblResource_Text;
-            this.arlblName.Text = Resources.rptPatientToday_arlblName_Text;
-            this.arlblPhone.Text = Resources.rptPatientToday_arlblPhone_Text;
-            this.arlblPhoneMobile.Text = Resources.ResText_PhoneMobile;
-            this.arlblAppText.Text = Resources.rptPatientToday_arlblAppText_Text;
-            this.arlblDentalRecord.Text = Resources.rptPatientToday_arlblDentalRecord_Text;
-            this.arlblpage.Text = Resources.rptPatientToday_arlblPage_Text;
+            this.arlblTime.Text = Properties.Resources.rptPatientToday_arlblTime_Text;
+            this.arlblPeriod.Text = Properties.Resources.rptPatientToday_arlblPeriod_Text;
+            this.arlblResource.Text = Properties.Resources.rptPatientToday_arlblResource_Text;
+            this.arlblName.Text = Properties.Resources.rptPatientToday_arlblName_Text;
+            this.arlblPhone.Text = Properties.Resources.rptPatientToday_arlblPhone_Text;
+            this.arlblPhoneMobile.Text = Properties.Resources.ResText_PhoneMobile;
+            this.arlblAppText.Text = Properties.Resources.rptPatientToday_arlblAppText_Text;
+            this.arlblDentalRecord.Text = Properties.Resources.rptPatientToday_arlblDentalRecord_Text;
+            this.arlblpage.Text = Properties.Resources.rptPatientToday_arlblPage_Text;
 
             // These status texts are loaded here so they follow the current resource language.
-            this._statusCanceled = Resources.rptPatientToday_statusTextCancelled;
-            this._statusTextAbsentee = Resources.rptPatientToday_statusTextAbsentee;
-            this._statusTextArrived = Resources.rptPatientToday_statusTextHasArrived;
+            this._statusCanceled = Properties.Resources.rptPatientToday_statusTextCancelled;
+            this._statusTextAbsentee = Properties.Resources.rptPatientToday_statusTextAbsentee;
+            this._statusTextArrived = Properties.Resources.rptPatientToday_statusTextHasArrived;
 
-            this.arlblCustNo.Text = Resources.rptPatientToday_arlblCustomerNo_Text;
-            this.arlblSSN.Text = Resources.rptPatientToday_arlblSSN_Text;
-            this.arlblPride.Text = Resources.rptPatientToday_arResText_Pride;
-            this.arlblProvider.Text = Resources.rptPatientToday_arlblProvider_Text;
+            this.arlblCustNo.Text = Properties.Resources.rptPatientToday_arlblCustomerNo_Text;
+            this.arlblSSN.Text = Properties.Resources.rptPatientToday_arlblSSN_Text;
+            this.arlblPride.Text = Properties.Resources.rptPatientToday_arResText_Pride;
+            this.arlblProvider.Text = Properties.Resources.rptPatientToday_arlblProvider_Text;
 
             // The date is taken when the report object is built, not when it is printed.
-            this.arlblDate.Text = Resources.rptAppointments_arlbPrintDate_Text + " " + System.DateTime.Now.ToShortDateString();
-            this.arlblFooterDesc.Text = "Opus Dental - " + Resources.frmToday_Text;
+            this.arlblDate.Text = Properties.Resources.rptAppointments_arlbPrintDate_Text + " " + System.DateTime.Now.ToShortDateString();
+            this.arlblFooterDesc.Text = "Opus Dental - " + Properties.Resources.frmToday_Text;
 
-            this.arlblXray.Text = Resources.frmToday_gridcolXRayDate + ":";
-            this.arlblOpg.Text = Resources.frmToday_gridcolOPGDate + ":";
-            this.arlblCeph.Text = Resources.frmToday_gridcolBWDate + ":"; 
+            this.arlblXray.Text = Properties.Resources.frmToday_gridcolXRayDate + ":";
+            this.arlblOpg.Text = Properties.Resources.frmToday_gridcolOPGDate + ":";
+            this.arlblCeph.Text = Properties.Resources.frmToday_gridcolBWDate + ":"; 
         }
         #endregion
 
