@@ -8,7 +8,6 @@
 //   public Form GetPrintRecallCardsForm()  --  CS0246: The type or namespace name 'frmPrintRecallCard' could not be found
 //   public Form GetBatchBookingsForm()  --  CS0246: The type or namespace name 'frmGetBatchBookings' could not be found
 //   public void OpenEmployeeDay(Form parent)  --  CS0246: The type or namespace name 'EmpDayUI' could not be found
-//   public DialogResult OpenSchedulerSetting()  --  CS0246: The type or namespace name 'frmSchedulerSetting' could not be found
 //   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found
 //   public Form GetToDayForm()  --  CS0246: The type or namespace name 'frmToday' could not be found
 //   internal void OpenPlannerNote(int plannerNoteID, DateTime plannerDate, Resource plannerRes  --  CS0246: The type or namespace name 'PlannerNoteUI' could not be found
@@ -157,17 +156,6 @@ namespace OPUS.UI.Scheduler
         {
             var tmp = new EmpDayUI(this);
             tmp.Display(parent);
-        }
-
-        public DialogResult OpenSchedulerSetting()
-        {
-            DialogResult result = new frmSchedulerSetting(this).ShowDialog();
-            // Appointments are refreshed only when the settings dialog is confirmed with OK.
-            if (result == DialogResult.OK)
-            {
-                RefreshAppointments(this);
-            }
-            return result;
         }
 
         public void OpenPlannerEmployee(Form parentForm, int employeeID)

@@ -460,6 +460,16 @@ namespace OPUS.UI.Scheduler
 
 
 
+        public DialogResult OpenSchedulerSetting()
+        {
+            DialogResult result = new frmSchedulerSetting(this).ShowDialog();
+            // Appointments are refreshed only when the settings dialog is confirmed with OK.
+            if (result == DialogResult.OK)
+            {
+                RefreshAppointments(this);
+            }
+            return result;
+        }
 
 
 
