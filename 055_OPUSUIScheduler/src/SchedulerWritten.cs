@@ -17,20 +17,6 @@ namespace OPUS.UI.Scheduler
         Mail = 2,
         SMS = 4
     }
-
-    // How a booking's notice is delivered, as flags (Booking.DeliveryMessageType, RecallSetting.NotifyType).
-    // 022's BookingFetcher leaves out "DeliveryMessageType != 7" (card, e-mail and SMS together), and 070's
-    // update 1519 sets DeliveryMessageType = Called (1) for bookings called by card: CallingCard 1, Email 2,
-    // Sms 4, their sum 7. The other values are new.
-    [Flags]
-    public enum DeliveryMessageType : short
-    {
-        NotSet = 0,
-        CallingCard = 1,
-        Email = 2,
-        Sms = 4,
-        SMSSystemPrinterEmail = CallingCard | Email | Sms
-    }
 }
 
 namespace OPUS.UI.Scheduler
@@ -111,5 +97,23 @@ namespace OPUS.UI.Scheduler
     {
         Day = 0,
         NextDay = 1
+    }
+}
+
+namespace OPUS.Main
+{
+    // How a booking's notice is delivered, as flags (Booking.DeliveryMessageType, RecallSetting.NotifyType); in
+    // namespace OPUS.Main, where the recall settings form names it (OPUS.Main.DeliveryMessageType).
+    // 022's BookingFetcher leaves out "DeliveryMessageType != 7" (card, e-mail and SMS together), and 070's
+    // update 1519 sets DeliveryMessageType = Called (1) for bookings called by card: CallingCard 1, Email 2,
+    // Sms 4, their sum 7. The other values are new.
+    [Flags]
+    public enum DeliveryMessageType : short
+    {
+        NotSet = 0,
+        CallingCard = 1,
+        Email = 2,
+        Sms = 4,
+        SMSSystemPrinterEmail = CallingCard | Email | Sms
     }
 }
