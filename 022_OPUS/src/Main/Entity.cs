@@ -702,6 +702,9 @@ namespace OPUS.Main
         SRE = 680,
         KasseDagbok = 681,
         ECONLICENSE = 682,
-        ECONLICENSEORGANISATION = 683
+        ECONLICENSEORGANISATION = 683,
+        // 055's recall settings window (its save and update buttons). The value is new: OpusDBPredef names no
+        // such entity.
+        SchedulerSetting = 684
     }
 }

@@ -20,6 +20,8 @@ namespace OPUS.Main
         Clinic = Business,
         // 055's CallingSettings reads the recall notice setting of the owner it names, the active business.
         OwnerSetting = Business,
+        // 055's recall settings window saves that same owner's setting under this name.
+        Valueless = OwnerSetting,
         Enterprise = 14,
         EmployeeBusiness = 15,
         GroupLocation = 20,
