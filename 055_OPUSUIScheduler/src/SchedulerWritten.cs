@@ -114,6 +114,8 @@ namespace OPUS.Main
         CallingCard = 1,
         Email = 2,
         Sms = 4,
-        SMSSystemPrinterEmail = CallingCard | Email | Sms
+        SMSSystemPrinterEmail = CallingCard | Email | Sms,
+        // The recall settings window's SMS box reads and sets the SMS flag under this name.
+        HL7 = Sms
     }
 }

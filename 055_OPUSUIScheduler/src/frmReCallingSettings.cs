@@ -7,7 +7,11 @@ namespace OPUS.UI.Scheduler
         public enum UpdateForType
         {
             Business = 0,
-            Provider = 1
+            Provider = 1,
+            // The main window opens this form under these names: from the appointment book's settings menu for the
+            // business (an actor), from the user's own parameters for the employee (the provider).
+            Actor = Business,
+            Employee = Provider
         }
 
         public enum SettingCode : byte
