@@ -994,6 +994,7 @@ namespace OPUS.Main
             this.recallSettingsToolStripMenuItem.Name = "recallSettingsToolStripMenuItem";
             this.recallSettingsToolStripMenuItem.Size = new Size(251, 22);
             this.recallSettingsToolStripMenuItem.Text = "Recall Settings";
+            this.recallSettingsToolStripMenuItem.Click += new System.EventHandler(recallSettingsToolStripMenuItem_Click);
             //
             // mnuBookingModelList
             //

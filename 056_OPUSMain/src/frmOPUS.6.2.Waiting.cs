@@ -72,21 +72,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frmReCallingSettings' does not exist in the namespace 'OPUS.UI.Scheduler'
-        private void mnuRecallSettingsToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                UI.Scheduler.frmReCallingSettings frmReCallingSettings =
-                    new UI.Scheduler.frmReCallingSettings(UI.Scheduler.frmReCallingSettings.UpdateForType.Employee);
-                frmReCallingSettings.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmExternalService' does not exist in the namespace 'OPUS.UI.Main'
         /// <summary>
         /// Open external services for the active provider
@@ -148,21 +133,6 @@ namespace OPUS.Main
         private void mnuTreatmentPeriod2_Click(object sender, EventArgs e)
         {
             OpenInitialBalance(BalanceLoadType.InheritedBalance2);
-        }
-
-        // waits for: The type or namespace name 'frmReCallingSettings' does not exist in the namespace 'OPUS.UI.Scheduler'
-        private void recallSettingsToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                UI.Scheduler.frmReCallingSettings frmReCallingSettings =
-                    new UI.Scheduler.frmReCallingSettings(UI.Scheduler.frmReCallingSettings.UpdateForType.Actor);
-                frmReCallingSettings.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
         }
 
         // waits for: The name 'ToggleEconomyButton' does not exist in the current context
@@ -604,7 +574,6 @@ namespace OPUS.Main
                 throw;
             }
 
-
         }
 
         // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning13'
@@ -852,7 +821,6 @@ namespace OPUS.Main
                 UI.General.UserMessage.ShowError(this, ex.ToString());
             }
         }
-
 
         // waits for: The name 'OpenExternalService' does not exist in the current context
         /// <summary>

@@ -69,6 +69,34 @@ namespace OPUS.Main
 
 
 
+        private void mnuRecallSettingsToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                UI.Scheduler.frmReCallingSettings frmReCallingSettings =
+                    new UI.Scheduler.frmReCallingSettings(UI.Scheduler.frmReCallingSettings.UpdateForType.Employee);
+                frmReCallingSettings.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void recallSettingsToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                UI.Scheduler.frmReCallingSettings frmReCallingSettings =
+                    new UI.Scheduler.frmReCallingSettings(UI.Scheduler.frmReCallingSettings.UpdateForType.Actor);
+                frmReCallingSettings.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
         #endregion [ Classic ERP ]
 
         #region [ E-PRESCRIPTION ]
