@@ -6,6 +6,8 @@ namespace OPUS.Main
     public enum Entity
     {
         None = 0,
+        // 055's list dialog gives its OK and Cancel buttons no entity ("not applicable").
+        NA = None,
         Register_Enterprises_Patients = 1,
         Add_Customers = 2,
         Journal_Health = 3,
@@ -730,12 +732,15 @@ namespace OPUS.Main
         Nothing = None,
         // 032's frmEnterprise ties its New/Save/Delete buttons to Service and the payment-reject box and date to KEP;
         // neither the first commit's seed nor 070's upgrade steps register them: new.
-        Service = 700,
-        KEP = 701,
+        Service = 685,
+        KEP = 686,
         // 032's frmPriceList ties New/Save/Delete to _109_pricelist: the price-list entity (070 registers
         // Application_Pricelist, "strPricelist", with read/write rights) under another name.
         _109_pricelist = Application_Pricelist,
         // 032's frmEvents ties its OK/Cancel buttons to Common; the first commit registers no such entity: new.
-        Common = 702
+        Common = 687,
+        // 055's recall settings window (its save and update buttons). The value is new: OpusDBPredef names no
+        // such entity.
+        SchedulerSetting = 684
     }
 }

@@ -148,6 +148,8 @@ namespace OPUS.Main
         NO = Norway,
         UK = UnitedKingdom,
         FI = Finland,
+        // 055's appointment card reads Denmark by its short name.
+        DK = Denmark,
         // India and Russia (049's Application.Utg1 gives them codes 8 and 9): no value in the first commit, new bits
         // that no OpusBuild flag uses.
         IN = 0x800000,
@@ -259,12 +261,12 @@ namespace OPUS.Main
         // 007's UpgradeSupport.FillCboProvider reads the doctors of an ordination (medical) install; new bit.
         OrdinationDoctor = 64,
         // Minor types that 007's forms (InngGiro2, Kostnadsoverslag) ask for; no value in the first commit: new bits.
-        Kredittinformasjon = 256,
-        RomeService = 512,
-        CareSystemAdmin = 1024,
-        Tandlakarnas = 2048,
+        Kredittinformasjon = 4096,
+        RomeService = 8192,
+        CareSystemAdmin = 16384,
+        Tandlakarnas = 32768,
         // 032's frmSearch gives the dentist caption the doctor wording in this minor type; stands nowhere: new bit.
-        Dentist = 4096,
+        Dentist = 65536,
         // 032's frmEmployeeArchive shows the university elements (year column, add button) in SEAM_HIU: the
         // University type under another name.
         SEAM_HIU = University
@@ -362,6 +364,8 @@ namespace OPUS.Main
         NotSet = 0,
         Read = 1,
         Create = 2,
+        // 055's resource window asks for the right to add (create) resources.
+        Add = Create,
         Modify = 4,
         Delete = 8,
         View = 16,

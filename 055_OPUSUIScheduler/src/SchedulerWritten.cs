@@ -1,0 +1,121 @@
+// Written from their callers: types of the appointment book that stand nowhere in the first commit.
+using System;
+
+namespace OPUS.UI.Scheduler
+{
+    // The settings holders (SettingHandler and its CallingSettings) name this interface; no caller reads a member of it.
+    public interface ISettings
+    {
+    }
+
+    // A recall's ways of notice, as flags (RecallData ORs and tests them against RecallSetting.NotifyType).
+    // Values: the same bits as DeliveryMessageType (frmPrintRecallCard reads RecallSetting.NotifyType as one).
+    [Flags]
+    public enum NotifiType
+    {
+        PrintedCard = 1,
+        Mail = 2,
+        SMS = 4
+    }
+}
+
+namespace OPUS.UI.Scheduler
+{
+    // The kind of a preblock (Preblock.PreblockType, a tinyint). The first eight in the order that
+    // UIScheduler.3.2 and PreblockToolTipHelper list them in their switches; the values are new: no SQL or
+    // seed data of the first commit names them.
+    public enum ePreblockType : byte
+    {
+        None = 0,
+        Standard = 1,
+        Administration = 2,
+        Price = 3,
+        Treatment = 4,
+        Patient = 5,
+        Recall = 6,
+        Internet = 7
+    }
+}
+
+namespace OPUS.Data.Scheduler
+{
+    // The age groups a preblock is narrowed to or widened by (Preblock.PatientHealthGroup/-None): bits, as
+    // UIScheduler.9's IsAge tests them (a power of two each). The values are new: no SQL or seed data of the
+    // first commit names them.
+    [Flags]
+    public enum ePatientHealthGroup
+    {
+        None = 0,
+        ChildSlotAge = 1,
+        ChildAge = 2,
+        YoungAdult = 4,
+        OldAge = 8
+    }
+}
+
+namespace OPUS.UI.Scheduler
+{
+    // What an unavailable booking category blocks (Booking row's ValidFor, read by UIScheduler.11's free-time
+    // check): the employee or the resource; the same numbers as Booking.TValidFor.
+    public enum primOption : short
+    {
+        employee = 0,
+        resource = 1
+    }
+
+    // A booking's history entry (BookingHistory.BookingHistoryType): the same numbers as 022's eBookingStatus
+    // states of the same meaning (Absentee 2, Cancelled 3, MovedPatient 4, MovedClinic 5, MovedQS 6,
+    // DeletedBySchedular 7 for a cancel by the clinic); Unknown 0 is new.
+    public enum eBookingHistoryType
+    {
+        Unknown = 0,
+        Absentee = 2,
+        CanceledPatient = 3,
+        MovedPatient = 4,
+        MovedClinic = 5,
+        MovedQuickCallSystem = 6,
+        CanceledClinic = 7
+    }
+
+    // The planner's colouring of bookings (Planner.Colour; SchedulerUI.5 shows the stored value 5 as the
+    // default). The values are new: no SQL or seed data of the first commit names them.
+    public enum eColorToDisplay
+    {
+        ctdDefault = 0,
+        ctdPride = 1,
+        ctdOwner = 2,
+        ctdPatient = 3,
+        ctdMoney = 4
+    }
+}
+
+namespace OPUS.UI.Scheduler
+{
+    // The booking search's day steps, passed as the search direction (UIScheduler.9 reads 0 as backward and 1 as
+    // forward): frmSearchBooking's previous-day button passes Day, its next-day button NextDay.
+    public enum eSearch : byte
+    {
+        Day = 0,
+        NextDay = 1
+    }
+}
+
+namespace OPUS.Main
+{
+    // How a booking's notice is delivered, as flags (Booking.DeliveryMessageType, RecallSetting.NotifyType); in
+    // namespace OPUS.Main, where the recall settings form names it (OPUS.Main.DeliveryMessageType).
+    // 022's BookingFetcher leaves out "DeliveryMessageType != 7" (card, e-mail and SMS together), and 070's
+    // update 1519 sets DeliveryMessageType = Called (1) for bookings called by card: CallingCard 1, Email 2,
+    // Sms 4, their sum 7. The other values are new.
+    [Flags]
+    public enum DeliveryMessageType : short
+    {
+        NotSet = 0,
+        CallingCard = 1,
+        Email = 2,
+        Sms = 4,
+        SMSSystemPrinterEmail = CallingCard | Email | Sms,
+        // The recall settings window's SMS box reads and sets the SMS flag under this name.
+        HL7 = Sms
+    }
+}
