@@ -47,6 +47,8 @@ namespace OPUS.UI.General
 		// The names 007's form designers pass (PurrEnkeltGebyr, frmAbonn ...); likewise General.
 		CurrencyField = General, CHAR = General, Constant = General, RTFText = General, Alphanummeric = General, FDecimal = General,
 		DEFAULT = General,
+		// frmJrLinje's designer (s4-forms2); likewise General.
+		GridField = General, Operational = General,
 		// BetAvt's amount boxes: a number field (the Number rule).
 		NumberT = Number
 	}
