@@ -85,7 +85,6 @@ Partial Public Class frmJrLinje
         End Try
     End Sub
 
-    Private _opusSetting As OpusSetting
 
     ''' <summary>
     ''' The group must be two characters: "G" or "T", then a digit. "G3" gives idx 2 and reads

@@ -27,47 +27,6 @@ Partial Public Class frmJrLinje
     Inherits frmBase
 
 #Region "CheckFieldsBasedOnInsuranceSystem"
-    Private Sub CheckInsurance()
-        ' Nothing happens until the form has finished loading.
-        If bLoaded = True Then
-            Select Case InsuranceSystem
-                Case Norsk.OpusNInsuranceSystem.IS2015, Norsk.OpusNInsuranceSystem.IS2016, Norsk.OpusNInsuranceSystem.IS2017, Norsk.OpusNInsuranceSystem.IS2018
-                    If lblRefTakstVerdi.Text <> "" Then
-                        HentNoTrRef2015(lblRefTakstVerdi.Text)
-                        ' The reference lookup uses the full code. Only afterwards are these codes
-                        ' cut to their first three characters, before the value goes to
-                        ' TakstVerdiL and the prices are set.
-                        If DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50130" Or DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50120" Or DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50115" Or DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50110" Then
-                            lblRefTakstVerdi.Text = Mid(DataKonv.IkkeNull(lblRefTakstVerdi.Text), 1, 3)
-                        End If
-                        TakstVerdiL.Text = lblRefTakstVerdi.Text
-                        SettNoRefusjonPriser()
-                        SettNoNavPriser()
-                    End If
-                Case Norsk.OpusNInsuranceSystem.IS2019, Norsk.OpusNInsuranceSystem.IS2020, Norsk.OpusNInsuranceSystem.IS2021
-                    If lblRefTakstVerdi.Text <> "" Then
-                        HentNoTrRef2019(lblRefTakstVerdi.Text)
-                        ' From 2019 only 50130 is shortened.
-                        If DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50130" Then
-                            lblRefTakstVerdi.Text = Mid(DataKonv.IkkeNull(lblRefTakstVerdi.Text), 1, 3)
-                        End If
-                        TakstVerdiL.Text = lblRefTakstVerdi.Text
-                        SettNoRefusjonPriser()
-                        SettNoNavPriser()
-                    End If
-                Case Norsk.OpusNInsuranceSystem.IS2022, Norsk.OpusNInsuranceSystem.IS2023, Norsk.OpusNInsuranceSystem.IS2024, Norsk.OpusNInsuranceSystem.IS2025, Norsk.OpusNInsuranceSystem.IS2026
-                    If lblRefTakstVerdi.Text <> "" Then
-                        HentNoTrRef2022(lblRefTakstVerdi.Text)
-                        If DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50130" Then
-                            lblRefTakstVerdi.Text = Mid(DataKonv.IkkeNull(lblRefTakstVerdi.Text), 1, 3)
-                        End If
-                        TakstVerdiL.Text = lblRefTakstVerdi.Text
-                        SettNoRefusjonPriser()
-                        SettNoNavPriser()
-                    End If
-            End Select
-        End If
-    End Sub
     Private Sub CheckKombinasjon()
         ' Clears the rule hint and restores the grid to its normal height of 209.
         Call ToolTip1.SetToolTip(Me.lblRefTakstVerdi, "")
@@ -282,40 +241,6 @@ Partial Public Class frmJrLinje
 
 #End Region
 
-    Private Function CheckMotivation() As String
-        Dim motivationText As String
-        Dim interestingCode As String
-
-        'CheckMotivation
-        Dim p As Patient = OpusGlobal.Instance().ActiveCustomer
-        If p.ConnectedToCounty Then
-            'Use invoice export type to see which field in Opus that will be exported to the county system.
-            'Then compare this specific code with the codes than assing motivation
-            Select Case p.CountySetting.InvoiceExportType
-                Case OPUS.Main.eInvoiceExportType.USE_CODE2
-                    interestingCode = txtPriceCode.Text
-                Case OPUS.Main.eInvoiceExportType.USE_CODE1
-                    interestingCode = txtInternalCode.Text
-                Case OPUS.Main.eInvoiceExportType.USE_CODE3
-                    interestingCode = txtIncuranceCode.Text
-            End Select
-
-            If Not String.IsNullOrWhiteSpace(p.CountySetting.MotivationCodes) AndAlso
-               Not String.IsNullOrWhiteSpace(interestingCode) AndAlso
-               p.CountySetting.MotivationCodes.Contains(interestingCode) Then
-                'We found a code which could or should be motivated. Ask for motivation form.
-                Dim motivationForm = New frmMotivation
-                motivationForm.ShowDialog()
-                If Not String.IsNullOrWhiteSpace(motivationForm.MotivationText) Then
-                    motivationText = motivationForm.MotivationText.Trim()
-                End If
-            End If
-        End If
-
-        ' Returns Nothing when no prompt was shown or the text was left blank.
-        Return motivationText
-
-    End Function
 
     Private Sub SaveMotivation(ByVal journalId As Integer, ByVal motivationText As String)
         ' Nothing is saved for journal id 0 or a blank text.
@@ -337,30 +262,6 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    ''' <summary>
-    ''' With Version20 the result is a count: 0, 1 or 2. From Version22 each amount is a flag, so
-    ''' atb1 gives 1, atb2 gives 2 and both give 3. Any other version returns 0.
-    ''' </summary>
-    Private Function GetATBNumber(ByVal atb1Amount As Decimal, ByVal atb2Amount As Decimal) As Decimal
-        Dim globals As OpusGlobal = OpusGlobal.Instance()
-        Dim num As Decimal = 0
-        If globals.App.FKServiceVersion = OPUS.BusinessLogic.Enums.FKServiceVersion.Version20 Then
-            If atb1Amount > 0 Then
-                num += 1
-            End If
-            If atb2Amount > 0 Then
-                num += 1
-            End If
-        ElseIf globals.App.FKServiceVersion >= OPUS.BusinessLogic.Enums.FKServiceVersion.Version22 Then
-            If atb1Amount > 0 Then
-                num += 1
-            End If
-            If atb2Amount > 0 Then
-                num += 2
-            End If
-        End If
-        Return num
-    End Function
 
     Private Function GetAllToothNo() As List(Of Integer)
         Dim collOfTeeth = New List(Of Integer)
