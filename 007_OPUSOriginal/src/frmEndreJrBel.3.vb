@@ -16,11 +16,9 @@ Partial Friend Class frmEndreJrBel
     Inherits OPUS.UI.General.frmBase
 #Region "Members"
     Private loadingSeTVR2008PriceList As Boolean
-    Private _seTvr2008ConditionsText As String
     Private _isSubscription As Boolean
     Private _canChangePrice As Boolean
     Private _canChangePricelist As Boolean
-    Private _firstPriceControlFocus As Boolean
     Private _sioValdationResponse As OPUS.UI.Dental.Services.SioValidationHttpClient.ValidationResponse
     Private _skipSioUpdate As Boolean
 
@@ -34,189 +32,10 @@ Partial Friend Class frmEndreJrBel
 
 #Region "Methods"
 
-    ''' <summary>
-    ''' Fills the alternate treatment combo for the chosen treatment and diagnosis, keeping
-    ''' selectedValue when it is in the list.
-    ''' </summary>
-    Private Sub LoadReferencepriseListAlternateTreatment(ByVal selectedValue As String)
-        Me.cboAlternateTreatment.DataSource = Nothing
-        Me.cboAlternateTreatment.Enabled = False
-        lblAlternateTreatment.Enabled = False
-        Dim dtReferencePriceList As DataTable
-        Dim drReferenceprice As DataRow
 
-        ' The combo is already cleared and disabled, so leaving here without a treatment and a
-        ' diagnosis leaves it empty.
-        If Me.cboTreatment.SelectedValue Is Nothing Or Me.cboDiagnose.SelectedValue Is Nothing Or Me.cboTreatment.SelectedValue = "0" Or Me.cboDiagnose.SelectedValue = "0" Then Exit Sub
-
-        Dim whereFilter As String = "TreatmentCode = '" & Me.cboTreatment.SelectedValue & "' AND DiagnosisCode = '" & Me.cboDiagnose.SelectedValue & "'"
-        dtReferencePriceList = DBFunctions.SelectDistinct("SeReferencePriceList", dsReferencePriceList.Tables("SeReferencePriceList"), "TreatmentCode", whereFilter)
-        Dim alternateTreatment As String = dtReferencePriceList.Rows(0)("AlternateTreatment").ToString
-        If alternateTreatment = "" Then
-            Exit Sub
-        End If
-        Me.cboAlternateTreatment.Enabled = True
-        lblAlternateTreatment.Enabled = True
-        dtReferencePriceList = dsReferencePriceList.Tables("Insurance").Clone
-        For Each rwITem As DataRow In dsReferencePriceList.Tables("Insurance").Rows
-            ' AlternateTreatment holds the allowed codes as one string; an insurance row is kept
-            ' when its code occurs anywhere in that string.
-            If alternateTreatment.Contains(rwITem("TreatmentCode").ToString) Then
-
-                dtReferencePriceList.ImportRow(rwITem)
-            End If
-        Next
-        ' Row with code 0 lets the user pick no alternate treatment; 0 is the empty value, as in
-        ' the checks above.
-        drReferenceprice = dtReferencePriceList.NewRow
-        drReferenceprice("TreatmentCode") = 0
-        drReferenceprice("TreatmentName") = OPUS.UI.General.Properties.Resources.ResText_None
-        drReferenceprice("DisplayedTreatmentCodeTreatmentName") = OPUS.UI.General.Properties.Resources.ResText_None
-        dtReferencePriceList.Rows.Add(drReferenceprice) 'Lägg till raden med ''Ingen''
-
-        ' The flag stays raised while the list is bound and selected, so the SelectedValueChanged
-        ' handlers skip their work; SetSeTvr2008Controls then runs once for the final state.
-        loadingSeTVR2008PriceList = True
-        dtReferencePriceList.DefaultView.Sort = "TreatmentCode"
-        Me.cboAlternateTreatment.DataSource = dtReferencePriceList
-        Me.cboAlternateTreatment.ValueMember = "TreatmentCode"
-        Me.cboAlternateTreatment.DisplayMember = "DisplayedTreatmentCodeTreatmentName"
-        Me.cboAlternateTreatment.SelectedValue = selectedValue
-        loadingSeTVR2008PriceList = False
-        SetSeTvr2008Controls()
-    End Sub
-    Private Sub cboTreatment_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTreatment.SelectedValueChanged
-        ' Skipped while a list is being rebuilt, to avoid reloading from a half-bound combo.
-        If loadingSeTVR2008PriceList Then
-            Exit Sub
-        End If
-        Dim diagnosis As String = ""
-        Dim alternateTreatment As String = ""
-        If Not Me.cboDiagnose.SelectedValue Is Nothing Then
-            diagnosis = Me.cboDiagnose.SelectedValue
-        End If
-        If Not Me.cboAlternateTreatment.SelectedValue Is Nothing Then
-            alternateTreatment = Me.cboAlternateTreatment.SelectedValue
-        End If
-        ' Reloads the dependent lists, keeping their current selections.
-        LoadReferencepriseListDiagnosis(diagnosis)
-        LoadcboAlternateTreatment(alternateTreatment)
-
-        FKCheckPatient()
-        UpdateSio10T()
-    End Sub
-
-    ''' <summary>
-    ''' Reloads the lists, then sets the cost sharing from the patient's dental care contract.
-    ''' </summary>
-    Private Sub cboDiagnose_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDiagnose.SelectedValueChanged
-        If Not loadingSeTVR2008PriceList Then
-            Dim treatment As String = ""
-            Dim alternateTreatment As String = ""
-            If Not Me.cboTreatment.SelectedValue Is Nothing Then
-                treatment = Me.cboTreatment.SelectedValue
-            End If
-            If Not Me.cboAlternateTreatment.SelectedValue Is Nothing Then
-                alternateTreatment = Me.cboAlternateTreatment.SelectedValue
-            End If
-
-            ' Avlästa priser
-            LoadReferencepriseListTreatment(treatment)
-            LoadcboAlternateTreatment(alternateTreatment)
-
-            ' TVR2008
-            Dim contract As SeDentalCareContract = CType(OpusGlobal.Instance.ActiveCustomerHandler, PatientHandler).FkPatientData.DentalCareContract
-            ' The contract counts only when active and today lies strictly between its start and
-            ' end dates.
-            If contract.SeDentalCareContractDiagnosis.Count > 0 AndAlso (contract.Active And contract.StartDate < Now And contract.EndDate > Now) Then
-                Dim diagInContract As Boolean = False
-                For Each diagnosis As SeDentalCareContractDiagnosis In contract.SeDentalCareContractDiagnosis
-                    If diagnosis.DiagnosisCode = Me.cboDiagnose.SelectedValue Then
-                        diagInContract = True
-                    End If
-                Next
-                ' BID on the journal row decides whether the contract belongs to this clinic or
-                ' another one, which sets the cost sharing below.
-                If contract.BusinessID = objJr.rs.Fields("BID").Value Then
-                    ' Same clinic: a contract diagnosis forces Subscription, any other forces
-                    ' Normal. Another clinic: a contract diagnosis forces Patient 100%, otherwise
-                    ' the user is only asked to leave Patient 100%. Each change of Checked fires
-                    ' the option handlers.
-                    If diagInContract Then
-                        If Not Me.optTVR2008Subscription.Checked Then
-                            UserMessage.ShowInformation("Patienten har ett abonnemang där denna diagnos ingår." & vbCrLf & "Fördelningen sätts automatiskt till Abonnemang")
-                            Me.optTVR2008Subscription.Checked = True
-                        End If
-                    Else
-                        If Not Me.optTVR2008.Checked Then
-                            UserMessage.ShowInformation("Patienten har ett abonnemang där denna diagnos inte ingår." & vbCrLf & "Fördelningen sätts automatiskt till Normal")
-                            Me.optTVR2008.Checked = True
-                        End If
-                    End If
-                Else
-                    If diagInContract Then
-                        If Not Me.optTVR2008Patient.Checked Then
-                            UserMessage.ShowInformation("Patienten har ett abonnemang hos en annan tandläkare där denna diagnos ingår. Försäkringskassan ger ingen ersättning för denna diagnos." & vbCrLf & "Fördelningen sätts automatiskt till Patient 100%")
-                            Me.optTVR2008Patient.Checked = True
-                        End If
-                    Else
-                        If Me.optTVR2008Patient.Checked Then
-                            If UserMessage.ShowQuestion("Patienten har ett abonnemang hos en annan tandläkare där denna diagnos inte ingår." & vbCrLf & _
-                                                     "Ska fördelningen sättas till Normal?") = Windows.Forms.DialogResult.Yes Then
-                                Me.optTVR2008.Checked = True
-                            End If
-                        End If
-                    End If
-                End If
-            End If
-            UpdateSio10T()
-        End If
-        ' This check lies outside the loading guard, so it runs even while the lists are being
-        ' rebuilt, once the combo is bound.
-        If Me.cboDiagnose.DisplayMember <> "" And Me.cboDiagnose.ValueMember <> "" Then
-            If Me.cboDiagnose.SelectedValue <> 0 Then
-                Dim dsTemp As DataSet = OPUS.Global.OpusGlobal.Instance.DentalWebService.GetSeFKPatientByActorID(CType(OPUS.Global.OpusGlobal.Instance.ActiveCustomer, OPUS.Data.Main.Actor).ActorID)
-                If dsTemp.Tables("SeDentalcareContract").Rows.Count Then
-                    For Each drFK As DataRow In dsTemp.Tables("SeDentalcareContract").Rows
-                        If CBool(drFK("Active")) Then
-                            ' Only active contracts at another organisation number count; a
-                            ' warning is shown for each matching diagnosis row, so duplicate rows
-                            ' repeat it.
-                            If drFK("OrganizationNumber") <> CType(OPUS.Global.OpusGlobal.Instance.ActiveBusiness, MainActor).OrgNo Then
-                                'Kontrollerar att diagnosen är med i FK Avtalet
-                                Dim drSeDentalcareContract() As DataRow = drFK.GetChildRows("SeDentalcareContractDiagnosis")
-                                If drSeDentalcareContract.Length Then
-                                    For Each drSeDentalcareContractDiagnosis As DataRow In drSeDentalcareContract
-                                        If drSeDentalcareContractDiagnosis("diagnosisCode") = Me.cboDiagnose.SelectedValue Then
-                                            UserMessage.ShowWarning("Denna diagnosen ingår i ett abonnemang hos en annan tandläkare." & vbCrLf & "Behandlingen sätts automatiskt till Patient 100%")
-                                            Me.optTVR2008Patient.Checked = True
-                                        End If
-                                    Next
-                                End If
-                            End If
-                        End If
-                    Next
-                End If
-
-            End If
-        End If
-    End Sub
 
     Private Sub cmdInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         OPUS.Global.OpusGlobal.Instance.OpenSeTVR2008Conditions(sender, New OPUS.Global.OpusSeTVR2008ConditionsEventArgs(Me, _seTvr2008ConditionsText))
-    End Sub
-    Private Sub cboAlternateTreatment_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboAlternateTreatment.SelectedValueChanged
-        If loadingSeTVR2008PriceList Then
-            Exit Sub
-        End If
-        SetReferencePriceData()
-    End Sub
-    Private Sub cbUseHighRefPrice_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbUseHighRefPrice.CheckedChanged
-        ' Ignored until the form has finished loading.
-        If Not bLoaded Then
-            Exit Sub
-        End If
-        SetReferencePriceData()
     End Sub
     Private Sub optTVR2008_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optTVR2008.CheckedChanged, optTVR2008Patient.CheckedChanged
         Dim rb As RadioButton = CType(sender, RadioButton)
@@ -230,15 +49,6 @@ Partial Friend Class frmEndreJrBel
             End If
             FKCheckPatient()
             UpdateSio10T()
-        End If
-    End Sub
-    Private Sub PrepareForPermissions()
-        _canChangePrice = PermissionProvider.HasAccess(OPUS.Global.OpusGlobal.Instance.Permission, OPUS.Main.Entity.SeTVR2008Settings, OPUS.Main.Permission.CanChangePrice)
-        _canChangePricelist = PermissionProvider.HasAccess(OPUS.Global.OpusGlobal.Instance.Permission, OPUS.Main.Entity.SeTVR2008SelectFee, OPUS.Main.Permission.CanChangePrice)
-
-        ' Also blocks paste through shortcuts and the context menu.
-        If _canChangePrice = False Then
-            txtPrice.ShortcutsEnabled = False
         End If
     End Sub
     Private Sub txtPrice_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.Enter
