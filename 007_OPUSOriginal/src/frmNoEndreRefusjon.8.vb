@@ -271,39 +271,10 @@ Partial Friend Class frmNoEndreRefusjon
         CType(cmdFinnBehTid, System.Windows.Forms.Button).Visible = True
         Call FillcboTime(cboBehTime, 5, dtAktTidspunkt)
     End Sub
-    Private Sub cmdFinnBehTid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFinnBehTid.Click
-        Try
-            GLBDate = Now
-            Dim frm As New frmJrBehTid()
-            frm.InsuranceSystem = InsuranceSystem
-            frm.GrpMain = GrpMain
-            frm.Dekningstype = Dekningstype
-            frm.ShowDialog()
-            ' A date above the OLE zero date counts as a chosen time.
-            If GLBDate > Date.FromOADate(0) Then
-                ' The "yyyy-mm-dd" format drops the time part. The time is passed separately to
-                ' the time list.
-                CType(dtpBehDato, System.Windows.Forms.DateTimePicker).Value = CDate(VB6.Format(GLBDate, "yyyy-mm-dd"))
-                Call FillcboTime(cboBehTime, 5, GLBDate)
-            End If
-            ' The shared date is reset so that a later reader does not take this dialog's result
-            ' as its own.
-            GLBDate = Date.FromOADate(0)
-        Catch ex As Exception
-            Call ErrMod.VisErr(Me, ex, "frmNoEndreRefusjon.cmdFinnBehTid_Click")
-
-        End Try
-    End Sub
 
     Private Sub dtpBehDato_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpBehDato.CloseUp
         ' This marks the date as changed even when the same date is picked again.
         isDirtyDatoTid = True
     End Sub
 
-    Private Sub dtpBehDato_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpBehDato.ValueChanged
-        ' This also fires when VisRegBehTid or cmdFinnBehTid set Value in code. So the flag is set
-        ' and CheckInsurance runs even without a user change.
-        isDirtyDatoTid = True
-        CheckInsurance()
-    End Sub
 End Class
