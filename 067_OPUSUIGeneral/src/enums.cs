@@ -49,6 +49,8 @@ namespace OPUS.UI.General
 		DEFAULT = General,
 		// frmJrLinje's designer (s4-forms2); likewise General.
 		GridField = General, Operational = General,
+		// frmNOTrygdRegning's designer (s4-forms2); likewise General.
+		MobileNr = General, DateTime = General, IntNum = General,
 		// BetAvt's amount boxes: a number field (the Number rule).
 		NumberT = Number
 	}
