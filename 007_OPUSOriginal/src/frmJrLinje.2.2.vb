@@ -98,4 +98,59 @@ Partial Public Class frmJrLinje
     Public WithEvents lblRef As System.Windows.Forms.Label
     Public WithEvents lblRefTakstTekst As System.Windows.Forms.Label
     Public WithEvents Line2 As System.Windows.Forms.Label
+    ''' <summary>
+    ''' Base constructor. Disse argumentene er strengt nødvendige.
+    ''' </summary>
+    Public Sub New(ByVal arrSelectedToothSurfaceIndex As Integer(), Optional ByVal addFilesToRemittance As Boolean = False, Optional ByVal addFilesToKjeveortopediskAvtale As Boolean = False)
+        MyBase.New()
+
+        ' The selected tooth surface indexes are stored as given. The array is not copied or
+        ' checked for Nothing here.
+        _arrSelectedToothSurfaceIndex = arrSelectedToothSurfaceIndex
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' This runs after InitializeComponent, so this position overrides the one set by the
+        ' designer.
+        btnReportDeflection.Location = New Point(5, 537)
+        ' The combo box shows each item's "Displayedname" member, so items placed in cboTn need a
+        ' member with exactly that name.
+        CType(cboTn, ListControl).DisplayMember = "Displayedname"
+        cmdAddFile.Visible = True
+
+
+        If addFilesToRemittance Then
+            'So in these instances a file can be added to the treatment entry from the file service queue.
+            If fileController.UsingStreamingAccess() Then
+                ' With streaming access, the transaction is opened with integrated security;
+                ' otherwise an ordinary transaction is opened. Either way, _sqlTransaction holds
+                ' the result.
+                _sqlTransaction = BusinessLogic.Facade.Connection.StartTransactionIntegratedSecurity()
+            Else
+                _sqlTransaction = BusinessLogic.Facade.Connection.StartTransaction()
+            End If
+            ' The transaction context must be set before AddFiles, so that files taken from the
+            ' queue are added inside this transaction.
+            fileController.SetTransactionContext(_sqlTransaction)
+
+            fileController.AddFiles()
+        End If
+
+        ' These are the same steps as in the remittance case. If both flags are true, the
+        ' transaction started here replaces the one held in _sqlTransaction.
+        If addFilesToKjeveortopediskAvtale Then
+            'So in these instances a file can be added to the treatment entry from the file service queue.
+            If fileController.UsingStreamingAccess() Then
+                _sqlTransaction = BusinessLogic.Facade.Connection.StartTransactionIntegratedSecurity()
+            Else
+                _sqlTransaction = BusinessLogic.Facade.Connection.StartTransaction()
+            End If
+            fileController.SetTransactionContext(_sqlTransaction)
+
+            fileController.AddFiles()
+        End If
+
+    End Sub
+
 End Class
