@@ -442,8 +442,7 @@ namespace OPUS.Main
         ReadBusiness = Own,
         ReadOnly = Read,
         Register = Create,
-        // 032's frmBusiness asks Add of its add buttons: the right to create.
-        Add = Create,
+        // 032's frmBusiness asks Add of its add buttons: the right to create (Add above).
         // 032's ctrlOffice leaves its buttons without a right under Undefined (NotSet); frmEnterprise asks HasAccess,
         // the right to access.
         Undefined = NotSet,
