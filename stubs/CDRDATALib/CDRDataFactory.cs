@@ -8,6 +8,8 @@ namespace CDRDATALib
     {
         SEARCH_PATIENT_LEVEL = 0,
         SEARCH_STUDY_LEVEL = 1,
+        // The name 007's CDR calls for the study level.
+        STUDY_LEVEL = 1,
         SEARCH_SERIES_LEVEL = 2,
         SEARCH_IMAGE_LEVEL = 3,
         // The name 007's ctlCdrPreview calls for the image level.
@@ -80,7 +82,10 @@ namespace CDRDATALib
         public System.Collections.IEnumerator GetEnumerator() => _items.GetEnumerator();
     }
 
-    /// <summary>The data factory as 007's ctlCdrPreview creates it (ProgId CDRDATALib.CDRDataFactory.1).</summary>
+    /// <summary>The data factory as 007's ctlCdrPreview creates it (ProgId CDRDATALib.CDRDataFactory.1); New CDRDataFactory
+    /// (007's CDR) creates the class named by CoClass, the stand-in below.</summary>
+    [System.Runtime.InteropServices.ComImport, System.Runtime.InteropServices.Guid("6E1C2A7B-3D4F-4B8E-9A21-5C7D8E9F0A13"),
+     System.Runtime.InteropServices.CoClass(typeof(CDRDataFactoryClass))]
     public interface CDRDataFactory
     {
         ICDRViewSet CreateUnassignedViewSet();
