@@ -211,26 +211,6 @@ namespace OPUS.Main
             permissionProvider.ApplyPermissions();
         }
 
-        // waits for: 'Permission' does not contain a definition for 'Undefined'
-        private void ApplyDefaultActorPermissions()
-        {
-            permissionProvider.SetEntity(_cmdPatient, Entity.Actor);
-            permissionProvider.SetPermission(_cmdPatient, Permission.Create);
-            permissionProvider.SetState(_cmdPatient, true);
-
-            permissionProvider.SetEntity(mnuRegCard, Entity.Actor);
-            permissionProvider.SetPermission(mnuRegCard, Permission.Create);
-            permissionProvider.SetState(mnuRegCard, true);
-
-            permissionProvider.SetEntity(mnuPatient, Entity.Undefined);
-            permissionProvider.SetPermission(mnuPatient, Permission.Undefined);
-            permissionProvider.SetState(mnuPatient, true);
-
-            permissionProvider.ApplyPermissions();
-
-            mnuPatient.Enabled = true;
-
-        }
 
         // waits for: The name 'ChangePatientImaging' does not exist in the current context
         private void PatientActivated(bool v8CustomerChange)

@@ -148,6 +148,26 @@ namespace OPUS.Main
                 e.Cancel = true;
             }
         }
+
+        private void ApplyDefaultActorPermissions()
+        {
+            permissionProvider.SetEntity(_cmdPatient, Entity.Actor);
+            permissionProvider.SetPermission(_cmdPatient, Permission.Create);
+            permissionProvider.SetState(_cmdPatient, true);
+
+            permissionProvider.SetEntity(mnuRegCard, Entity.Actor);
+            permissionProvider.SetPermission(mnuRegCard, Permission.Create);
+            permissionProvider.SetState(mnuRegCard, true);
+
+            permissionProvider.SetEntity(mnuPatient, Entity.Undefined);
+            permissionProvider.SetPermission(mnuPatient, Permission.Undefined);
+            permissionProvider.SetState(mnuPatient, true);
+
+            permissionProvider.ApplyPermissions();
+
+            mnuPatient.Enabled = true;
+
+        }
     }
 
 }

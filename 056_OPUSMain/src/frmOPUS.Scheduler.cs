@@ -1,4 +1,4 @@
-// Waits for 055's OPUS.UI.Scheduler.UIScheduler (left out of 055): the appointment book's facade and the members that use it.
+// 055's OPUS.UI.Scheduler.UIScheduler: the appointment book's facade and the members that use it.
 using System;
 using System.ComponentModel;
 using System.Runtime.InteropServices;
@@ -15,5 +15,17 @@ namespace OPUS.Main
 	public sealed partial class frmOPUS : OPUS.UI.General.frmBase
     {
 		OPUS.UI.Scheduler.UIScheduler								_objUIScheduler;
+
+		// Written from its callers (menu handlers, bookings, recalls): the appointment book's facade kept in
+		// _objUIScheduler, made on first use over this window's client area.
+		internal OPUS.UI.Scheduler.UIScheduler ObjUIScheduler
+		{
+			get
+			{
+				if (_objUIScheduler == null)
+					_objUIScheduler = new OPUS.UI.Scheduler.UIScheduler(this.ClientRectangle);
+				return _objUIScheduler;
+			}
+		}
     }
 }

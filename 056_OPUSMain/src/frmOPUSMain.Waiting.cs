@@ -396,18 +396,6 @@ namespace OPUS.Main
             _objGlobal.ChangeActiveEmployee(this, employeeId, businessId, false);
         }
 
-        // waits for: The type or namespace name 'Journal' could not be found
-        /// <summary>
-        /// Closes the Journal form if open.
-        /// </summary>
-        private void V8CloseJournal()
-        {
-            Journal journal = (Journal)this.GetOpenedForm(typeof(Journal));
-            if (journal != null)
-            {
-                journal.Close();
-            }
-        }
 
         // waits for: The name 'OpenAbout' does not exist in the current context
         /// <summary>

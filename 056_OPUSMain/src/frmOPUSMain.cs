@@ -252,5 +252,17 @@ namespace OPUS.Main
             new OptinHelper().SetInvoiceButton(((OPUS.Data.Main.Actor)_objGlobal.ActiveBusiness).ActorID, ((OPUS.Data.Main.Actor)_objGlobal.ActiveCustomer).ActorType, _cmdInvoice, Properties.Resources.OPUS_cmdInvoice_Text);
         }
 
+
+        /// <summary>
+        /// Closes the Journal form if open.
+        /// </summary>
+        private void V8CloseJournal()
+        {
+            Journal journal = (Journal)this.GetOpenedForm(typeof(Journal));
+            if (journal != null)
+            {
+                journal.Close();
+            }
+        }
     }
 }
