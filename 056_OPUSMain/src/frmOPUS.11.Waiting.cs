@@ -390,11 +390,6 @@ namespace OPUS.Main
             return bRetVal;
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch' and no accessible extension method 'OpenSearch' accepting a first argument of type 'frmOPUS' could be found
-        private CustomerSearchResult OpusGlobal_OpenSearch(object sender, OpusSearchEventArgs e)
-        {
-            return this.OpenSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch, e.SearchField, e.SearchTerm, e.SearchType);
-        }    
 
         // waits for: 'frmOPUS' does not contain a definition for 'OpenNatRegSearch' and no accessible extension method 'OpenNatRegSearch' accepting a first argument of type 'frmOPUS' could be found
         private NatRegSearchResult OpusGlobal_OpenNatRegSearch(object sender, OpusSearchEventArgs e)

@@ -499,5 +499,10 @@ namespace OPUS.Main
             }
         }
 
+
+        private CustomerSearchResult OpusGlobal_OpenSearch(object sender, OpusSearchEventArgs e)
+        {
+            return this.OpenSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch, e.SearchField, e.SearchTerm, e.SearchType);
+        }    
     }
 }
