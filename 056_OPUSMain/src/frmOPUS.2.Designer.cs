@@ -557,6 +557,7 @@ namespace OPUS.Main
             this.mnuSelectPatient.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.A | System.Windows.Forms.Keys.Control)));
             this.mnuSelectPatient.Size = new System.Drawing.Size(202, 22);
             this.mnuSelectPatient.Text = "Select Patient";
+            this.mnuSelectPatient.Click += new System.EventHandler(this.mnuSelectPatient_Click);
             // mnuToday
             this.mnuToday.Name = "mnuToday";
             this.mnuToday.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.D | System.Windows.Forms.Keys.Control)));

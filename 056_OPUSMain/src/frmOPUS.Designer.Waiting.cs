@@ -29,8 +29,6 @@ namespace OPUS.Main
             this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 563
             this.mnuNewCard.Click += new System.EventHandler(this.mnuNewCard_Click);
-            // line 569
-            this.mnuSelectPatient.Click += new System.EventHandler(this.mnuSelectPatient_Click);
             // line 575
             this.mnuToday.Click += new System.EventHandler(this.mnuToday_Click);
             // line 611

@@ -34,18 +34,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenSearch' does not exist in the current context
-        private void mnuSelectPatient_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenSearch();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
         // waits for: The name 'OpenSMSSetting' does not exist in the current context
         private void mnuSMSSetting_Click(System.Object sender, System.EventArgs e)

@@ -528,5 +528,17 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuSelectPatient_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenSearch();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }
