@@ -171,6 +171,14 @@ namespace OPUS.UI.General
 		}
 
 		/// <summary>
+		/// The panel's tooltip (018's frmHealth sets the toolbox button's text through it); written from the callers.
+		/// </summary>
+		public System.Windows.Forms.ToolTip ToolTip
+		{
+			get {return toolTip;}
+		}
+
+		/// <summary>
 		/// Occurs when the ToolBox_Button is clicked
 		/// </summary>
 		private void _cmdToolBox_Click(object sender, EventArgs e)

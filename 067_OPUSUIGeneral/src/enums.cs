@@ -170,6 +170,9 @@ namespace OPUS.UI.General
         UserGroupPermissions,
         // 032's frmPrintMergeReport prints the merge report with no print type of its own; stands nowhere: new.
         None,
+        // 018's health declaration prints the blank form (UI_Health) and the filled ones (PatientHealthHistory); stand nowhere: new.
+        UI_Health,
+        PatientHealthHistory,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview
 	}

@@ -8,19 +8,19 @@ using DataDynamics.ActiveReports;
 
 using OPUS.BusinessLogic.Const;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.Data;
-using OPUS.BusinessLogic.Data.Patient;
+// stands nowhere: using OPUS.BusinessLogic.Data;
+// stands nowhere: using OPUS.BusinessLogic.Data.Patient;
 using OPUS.Data;
 using OPUS.Data.Main;
 using OPUS.Global;
-using OPUS.Localization;
+// stands nowhere: using OPUS.Localization;
 using OPUS.Main;
-using OPUS.Report;
+// stands nowhere: using OPUS.Report;
 using OPUS.UI.General;
-using OPUS.UI.General.Dialogs.Search;
-using OPUS.Utils;
+// stands nowhere: using OPUS.UI.General.Dialogs.Search;
+// stands nowhere: using OPUS.Utils;
 
-using finnishSocialSecurity = OPUS.EPrescription.Finnish.SocialSecurityConversation;
+// stands nowhere: using finnishSocialSecurity = OPUS.EPrescription.Finnish.SocialSecurityConversation;
 
 namespace OPUS.UI.Dental.Health
 {
@@ -37,7 +37,7 @@ namespace OPUS.UI.Dental.Health
 		{
 			OpusGlobal global = OpusGlobal.Instance();
 
-			if (General.UseFM)
+			if (OPUS.BusinessLogic.Const.General.UseFM)
 			{
 				if (global.ActiveUser.IsFMUser && global.IsEprescriptionNorwayServiceRunning())
 				{
@@ -131,48 +131,6 @@ namespace OPUS.UI.Dental.Health
 		}
 
 
-		/// <summary>
-		/// Generates a new medication
-		/// </summary>
-		public virtual void GenerateNewMedication()
-		{
-			try
-			{
-				var medicamentCboList = new List<CboItemOpus>();
-				var removedMedicaments = new List<int>();
-				var f = new frmMedicine(_dsHealth, ref medicamentCboList, ref removedMedicaments);
-
-				if(f.ShowDialog() == DialogResult.OK)
-				{
-					// Add all the new Medicaments in the selectionList to the Health. (no effect on those that already
-					// exist i the Health) 
-					foreach(var medicament in medicamentCboList)
-					{
-						AddMedicamentToHealth(medicament.ID, medicament.DisplayedName);
-					}
-
-					// Removes all deleted Medicaments from the Health
-					foreach(var medicament in removedMedicaments)
-					{
-						RemoveMedicamentFromHealth(medicament);
-					}
-
-					Fill_gridMedicaments(_selectedHealthID);
-
-					// Save is turned on only when the DataSet holds pending changes. Confirming
-					// the dialog with nothing added or removed leaves Save as it was.
-					if(_dsHealth.HasChanges())
-					{
-						// Save buttom activated when the note changes
-						buttonPanel.Save_Button.Enabled = true;
-					}
-				}
-			}
-			catch(Exception e)
-			{
-				HandleError(e);
-			}
-		}
 
 		/// <summary>
 		/// Adds a medicament to the Health
@@ -395,7 +353,7 @@ namespace OPUS.UI.Dental.Health
 		{
 			string text = "SFM";
 
-			if (General.UseFM)
+			if (OPUS.BusinessLogic.Const.General.UseFM)
 				text = "FM";
 			
 			return text;

@@ -5,7 +5,7 @@ using System.Drawing;
 
 using DataDynamics.ActiveReports.Export.Pdf;
 
-using OPUS.Data.Database;
+// stands nowhere: using OPUS.Data.Database;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;
@@ -117,13 +117,13 @@ namespace OPUS.UI.Dental.Health
                 OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(OpusGlobal.Instance().ActiveEmployee.ActorID,
                     OpusGlobal.Instance().ActiveBusiness.ActorID,
                     OpusGlobal.Instance().ActiveCustomer.ActorID,
-                    Main.AuditTable.Health_health, this._selectedHealthID, 0, Main.AuditType.View, Main.AuditEvent.UserPrintHealth, Main.AuditSeverity.Information, "Print Health PatientID " + OpusGlobal.Instance().ActiveCustomer.ActorID.ToString(), false)
+                    OPUS.Main.AuditTable.Health_health, this._selectedHealthID, 0, OPUS.Main.AuditType.View, OPUS.Main.AuditEvent.UserPrintHealth, OPUS.Main.AuditSeverity.Information, "Print Health PatientID " + OpusGlobal.Instance().ActiveCustomer.ActorID.ToString(), false)
                     );
             else
                 OpusGlobal.Instance().AuditAddRecord(null, new OpusAuditEventArgs(OpusGlobal.Instance().ActiveEmployee.ActorID,
                     OpusGlobal.Instance().ActiveBusiness.ActorID,
                     OpusGlobal.Instance().ActiveCustomer.ActorID,
-                    Main.AuditTable.Health_health, 0, 0, Main.AuditType.View, Main.AuditEvent.UserPrintHealth, Main.AuditSeverity.Information, "Print New Health PatientID " + OpusGlobal.Instance().ActiveCustomer.ActorID.ToString(), false)
+                    OPUS.Main.AuditTable.Health_health, 0, 0, OPUS.Main.AuditType.View, OPUS.Main.AuditEvent.UserPrintHealth, OPUS.Main.AuditSeverity.Information, "Print New Health PatientID " + OpusGlobal.Instance().ActiveCustomer.ActorID.ToString(), false)
                     );
         }
 
@@ -170,22 +170,6 @@ namespace OPUS.UI.Dental.Health
         }
         #endregion Printing
         #region Events
-        private void cmdSign_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                // Locked records may be signed as long as they are still unsigned. Every other
-                // state only gets a warning.
-                if (_state == HealthDocumentStatus.UnlockedUnsigned || _state == HealthDocumentStatus.LockedUnsigned) // allow signing of locked recores as well
-                    sign(this._selectedHealthID);
-                else
-                    UserMessage.ShowWarning(Resources.frmHealth_ErrMsg2_Text.Replace("\\n", "\n"));
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
         private void buttonPanel_CancelButton_Click(object sender, System.EventArgs e)
         {
@@ -312,25 +296,6 @@ namespace OPUS.UI.Dental.Health
             _loadingLocalData = false;
         }
 
-        private void cmdAddMedication_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                if (_state == HealthDocumentStatus.UnlockedUnsigned)
-                {
-                    GenerateNewMedication();
-
-                    if (_dsHealth.HasChanges())
-                        SetModified(true);
-                }
-                else
-                    UserMessage.ShowWarning(Resources.frmHealth_ErrMsg2_Text.Replace("\\n", "\n"));
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
         private void cmdRemoveMedication_Click(object sender, System.EventArgs e)
         {
             try
@@ -693,7 +658,7 @@ namespace OPUS.UI.Dental.Health
                 // unmark special text!
                 if (this.SelectedHealthPropObject != null)
                     this.SelectedHealthPropObject.label.Font = new Font(this.SelectedHealthPropObject.label.Font
-                        , this.SelectedHealthPropObject.label.Font.Style - (this.SelectedHealthPropObject.label.Font.Style & FontStyle.Underline));
+                        , (FontStyle)(this.SelectedHealthPropObject.label.Font.Style - (this.SelectedHealthPropObject.label.Font.Style & FontStyle.Underline)));
             }
             else
             {

@@ -620,6 +620,8 @@ namespace OPUS.Main
         UIPatientRegistrationMergePatient = 605,
         UI_Health = 606,
         UI_Toolbox = 607,
+        // 018's health toolbox (frmHealthToolBox.SetPermissions) ties its buttons to Setter: the toolbox entity under another name.
+        Setter = UI_Toolbox,
         USR_PlannedCompleted = 608,
         UiPatient = 609,
         UiPatientRegistration = 610,

@@ -175,7 +175,10 @@ namespace OPUS.Main
         // commit: new bit.
         Unknown = None,
         Max = General,
-        NorwayWithLSF = 0x40000000
+        NorwayWithLSF = 0x40000000,
+        // 018's blank health declaration (rptHealth) leaves three fields out for Spanish installations; no value in the
+        // first commit: new bit that no OpusBuild flag uses.
+        Spanish = 0x10000
     }
 
     [Serializable]
@@ -419,6 +422,8 @@ namespace OPUS.Main
         RootAccess = FullControl,
         ListAndPreview = View,
         SpecialAccess = Yes,
+        // 018's health declaration ties its toolbox button to Use: the single right of an execute-type entity, Yes (as Execute).
+        Use = Yes,
         // 007's BetAvt designer asks Insert: the right to create.
         Insert = Create,
         // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.
