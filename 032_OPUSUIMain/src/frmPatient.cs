@@ -145,7 +145,7 @@ namespace OPUS.UI.Main
             FillCboCareModel();
             FillCboCounty();
             FillSTBPatientGroup();
-            cmdAnnouncement.Enabled = OpusGlobal.Instance().Permission.HasAccess(Entity.Announcement, Permission.Announcement);
+            cmdAnnouncement.Enabled = OpusGlobal.Instance().Permission.HasAccess(Entity.Announcement, Permission.Yes);
             RepositionHomeControls(20);
         }
 
@@ -219,10 +219,10 @@ namespace OPUS.UI.Main
         private void SetPermissions()
         {
             permissionProvider.SetEntity(dtmFreeCard, Entity.Patient);
-            permissionProvider.SetPermission(dtmFreeCard, Permission.ModifyAllow);
+            permissionProvider.SetPermission(dtmFreeCard, Permission.Modify);
             permissionProvider.SetState(dtmFreeCard, true);
             permissionProvider.SetEntity(dtmFreeCardEnd, Entity.Patient);
-            permissionProvider.SetPermission(dtmFreeCardEnd, Permission.ModifyAllow);
+            permissionProvider.SetPermission(dtmFreeCardEnd, Permission.Modify);
             permissionProvider.SetState(dtmFreeCardEnd, true);
             var ctrls = new List<Component>
                 {
@@ -236,7 +236,7 @@ namespace OPUS.UI.Main
             foreach (var ctrl in ctrls)
             {
                 permissionProvider.SetEntity(ctrl, Entity.Patient);
-                permissionProvider.SetPermission(ctrl, Permission.ModifyAllow);
+                permissionProvider.SetPermission(ctrl, Permission.Modify);
                 permissionProvider.SetState(ctrl, true);
             }
         }

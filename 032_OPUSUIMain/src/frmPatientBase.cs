@@ -132,7 +132,7 @@ namespace OPUS.UI.Main
         public void SetControls()
         {
             var og = OPUS.Global.OpusGlobal.Instance();
-            bool autoCentury = (bool)og.Setting.GetSetting(SystemSettings.PatientRegCardAutoCenturyOnSSN, AccessLevel.Employee);
+            bool autoCentury = (bool)og.Setting.GetSetting(opusSettingGroup.Patient, opusPatientSetting.AutomaticCentury);
 
             opusSSN.AutoCentury = autoCentury;
 

@@ -1,0 +1,36 @@
+// Written from its callers (frmPatientBase: new PersonService() and HasCompleteConfiguration, which shows the card's
+// register check box): the population-register person service wrapper stands nowhere in the first commit. Only
+// the members the building callers read are here; the search members PatientUIBase and PersonalServiceHelper call
+// come with them.
+using System.Collections;
+using System.Data;
+using OPUS.BusinessLogic.Controllers;
+using OPUS.DataAccess.Main.ExternalService;
+
+namespace OPUS.UI.Main
+{
+    public class PersonService
+    {
+        /// <summary>
+        /// True when the person service is stored as active with a URL (the external-service settings of the database).
+        /// </summary>
+        public bool HasCompleteConfiguration
+        {
+            get
+            {
+                string userName = string.Empty;
+                string password = string.Empty;
+                bool active = false;
+                string url = string.Empty;
+                Hashtable buttonTexts = null;
+                DataSet dsExternalServices = null;
+                bool testMode = false;
+                new ExternalServicesController().GetDetailsForExternalService(
+                    ExternalServiceImplemenatation.ExternalServiceTypeID.PersonService,
+                    OPUS.Main.ExternalServiceValidFor.Database, -1,
+                    ref userName, ref password, ref active, ref url, ref buttonTexts, ref dsExternalServices, ref testMode);
+                return active && !string.IsNullOrEmpty(url);
+            }
+        }
+    }
+}
