@@ -13,6 +13,8 @@ namespace OPUS.Main
         // (GuardianUI); 070's Inserthome procedure fixes 5 for household rows. The first commit gives these no
         // value: new.
         OPUSactor = 1,
-        GuardianUI = 4
+        GuardianUI = 4,
+        // 032's PatientUIBase gives guardians it creates from the population register this type: imported.
+        Source_PRIVILIX = Imported
     }
 }

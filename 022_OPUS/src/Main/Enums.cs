@@ -269,7 +269,9 @@ namespace OPUS.Main
         Dentist = 65536,
         // 032's frmEmployeeArchive shows the university elements (year column, add button) in SEAM_HIU: the
         // University type under another name.
-        SEAM_HIU = University
+        SEAM_HIU = University,
+        // 032's PatientUIBase sends Sectra messages only in the Norwegian DentalCare type; stands nowhere: new bit.
+        DentalCare = 131072
     }
 
     [Serializable]
@@ -425,6 +427,8 @@ namespace OPUS.Main
         New = Create,
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
         Update = Modify,
+        // 032's PatientUIBase (changing an SSN) and 055's SchedulerUI ask Change: the right to modify.
+        Change = Modify,
         // 007's clsAccounts/clsAccountItem ask licence-type entities for these rights the way UpgradeSupport asks its
         // licence entities for SKRIVE (every bit of the short is taken): the write right under other names.
         Kassajournal = WRITE,

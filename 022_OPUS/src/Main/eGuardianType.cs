@@ -12,6 +12,15 @@ namespace OPUS.Main
         Two = 2,
         // 032's SMS.cs: the first and the second guardian.
         IsPrimaryGuardian = One,
-        IsSecondaryGuardian = Two
+        IsSecondaryGuardian = Two,
+        // 032's PatientUIBase pieces: the first and the second guardian under the names of their versions
+        // (MotherOrFather is the first, paired with Second for the two invoice boxes).
+        First = One,
+        Second = Two,
+        GuardianParent1 = One,
+        GuardianParent2 = Two,
+        MotherOrFather = One,
+        Guardian_1 = One,
+        Guardian_2 = Two
     }
 }
