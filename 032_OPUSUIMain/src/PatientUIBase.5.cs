@@ -22,19 +22,8 @@ namespace OPUS.UI.Main
     /// <summary>
     /// Summary description for PatientUIBase.
     /// </summary>
-    public class PatientUIBase : CustomerUIBase
+    public partial class PatientUIBase : CustomerUIBase
     {
-        protected DataSet _dsActorGroups;
-        protected DataSet _dsPatientFromPRIVILIX;
-        private const string RemoveGuardiansWithoutParentalResponsibility = "RemoveGuardiansWithoutParentalResponsibility";
-
-        public bool _setCustomerNo;
-
-        private int _ageLimitForGuardianQuestion;
-
-        protected override string tableName => "Patient";
-
-        internal frmPatient frmPatient { get; set; }
 
         #region Guardian updates from PRIVILIX
 
@@ -233,7 +222,6 @@ namespace OPUS.UI.Main
                     
             }
 
-            SetGuardianRoleCaptions();
         }
         
         private DataRow CreateNewGuardianRow( int patientID, Stack<int> freeGuardianTypes, DataRow newGuardian, bool isAdult)
@@ -860,17 +848,6 @@ namespace OPUS.UI.Main
             }
         }
 
-        private void frmPatient_NewPatientGroup_Click(object sender, System.EventArgs e)
-        {
-            if (OpusGlobal.Instance().HasPatientCategoriesLicence())
-            {
-                ManageCategoriesNew();
-            }
-            else
-            {
-                ManageCategories();
-            }
-        }
 
         private void ManageCategoriesNew()
         {
@@ -890,40 +867,6 @@ namespace OPUS.UI.Main
             _dirty = true;
         }
 
-        private void ManageCategories()
-        {
-            var updated = false;
-            var allItemsChecked = new List<CboItemOpus>();
-            var previouslyControlledItems = new List<int>();
-
-            // The dialog fills both lists by reference: groups to add and group ids to remove.
-            var dlg = new frmActorGroup(_dsActorGroups, ref allItemsChecked, ref previouslyControlledItems);
-            var res = dlg.ShowDialog(base.frm);
-            base.frm.Refresh();
-            if (res == DialogResult.OK)
-            {
-                var patientId = (int)((DataRowView) _bmActor.Current).Row["ActorID"];
-
-                foreach (var cboItem in allItemsChecked)
-                {
-                    AddActorGroupToRegistration(patientId, cboItem.ID, cboItem.DisplayedName);
-                }
-                foreach (var groupId in previouslyControlledItems)
-                {
-                    RemoveActorGroupFromRegistration(patientId, groupId);
-                }
-
-                if (_dsActorGroups.HasChanges())
-                {
-                    updated = true;
-                }
-            }
-            if (updated)
-            {
-                _dirty = true;
-            }
-
-        }
 
         private List<int> GetOldConnectedTo()
         {

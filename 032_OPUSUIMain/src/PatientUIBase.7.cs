@@ -340,79 +340,7 @@ namespace OPUS.UI.Main
 			OpusGlobal.Instance().OpenCustomerHistoryWindow(this,e);
 		}
 
-		private void cmdPrivilixUpdate_Click(object sender,EventArgs e)
-		{
-			if (!_loadingData)
-			{
-				_dirty = true;
-				if (bmActor.Position >= 0)
-				{
-					if(Convert.ToBoolean(((DataRowView)bmActor.Current)["PRIVILIXImport"])==false)
-					{
-						UpdatePatientFromPRIVILIX(_dsUpdatePasient);
-					}
-					else
-					{
-						UserMessage.ShowInformation("Pasient satt inaktiv til å oppdatere fra Folkeregisteret!");
-					}
-				}
-			}
-		}
 
-		private void cmdChangeLastName_Click(object sender,EventArgs e)
-		{
-			if (!OkToChangeLastName())
-			{
-				return;
-			}
-            string actorNbr = "";
-            string lastName = frmPatient.txtLastName.Text.Trim();
-            short changeType = 0;
-            OpusGlobal global = OpusGlobal.Instance();
-            frmChangeLastName frm = new frmChangeLastName();
-			try
-			{
-				if ((int)((DataRowView)bmActor.Current)["ActorID"] > 0 && frmPatient.txtPreLastName.Text.Trim() != "")
-				{
-                    foreach ( Control c in frm.Controls)
-					{
-						if (c is  FirstLetterUpperCaseTextBox)
-						{
-                            (c as  FirstLetterUpperCaseTextBox).UppercaseOff = true;
-						}
-					}
-				}
-			}
-			catch(Exception ex)
-			{
-				// do nothing
-			}
-            if (frm.ShowDialog(ref actorNbr, ref changeType) == DialogResult.OK && dsActor.Tables.Contains("PreLastName"))
-            {
-                LastNameChangeType cType;
-                if (changeType == 1)
-                {
-                    cType = LastNameChangeType.MarriedAnnual;
-                }
-                else
-                {
-                    cType = LastNameChangeType.MarriedAlways;
-                }
-
-                DataRow dr = dsActor.Tables["PreLastName"].NewRow();
-                dr["Actor_ID"] = ((DataRowView)bmActor.Current)["ActorID"];
-                dr["LastName"] = lastName;
-                dr["ChangeType"] = (short)cType;
-                dsActor.Tables["PreLastName"].Rows.Add(dr);
-
-                DataSet dsm = global.MainWebService.SavePreLastName(dsActor.GetChanges());
-                dsActor.Tables["PreLastName"].Merge(dsm.Tables["PreLastName"]);
-                ((DataRowView)bmActor.Current)["LastName"] = actorNbr;
-                dsActor.Tables["PreLastName"].AcceptChanges();
-
-                Save();
-            }
-		}
 
 		private bool OkToChangeLastName()
 		{
@@ -537,7 +465,7 @@ namespace OPUS.UI.Main
                     string body = Properties.Resources.frmPatientBase_Todays_code_message + "\n" + Properties.Resources.frmPatientBase_Todays_code_code + (((BusinessBase)global.ActiveBusiness).BLID * 6).ToString();
                     double todaysCode = ((BusinessBase)global.ActiveBusiness).BLID * 6 * DateTime.Today.ToOADate();
 
-                    string enteredCode = UserMessage.InputBox(this.frmPatient, Properties.Resources.frmPatientBase_Todays_code, body, "");
+                    string enteredCode = UserMessage.InputBox(this.frmPatient, Properties.Resources.frmPatientBase_Todays_code, body, "", HorizontalAlignment.Left);
                     if (enteredCode != "")
                     {
                         //Do a double test in case the different client PCs have different decimal separator, culture etc.
@@ -606,72 +534,6 @@ namespace OPUS.UI.Main
             ChangeSSN();
         }
 
-        private void cmdInvoicingRefNo_Click(object sender, EventArgs e)
-        {
-            bool newValsPresenet = true;
-            string birthDate = "";
-            string custNbr = "";
-
-            if (frmPatient.opusSSN.DateIsValid())
-            {
-                DateTime dt = frmPatient.opusSSN.GetBirthDate();
-                if (dt > DateTime.MinValue)
-                    birthDate = dt.Year.ToString().Substring(2, 2) + dt.Month.ToString("00") + dt.Day.ToString("00");
-            }
-            if (birthDate.Length == 0)
-            {
-                newValsPresenet = false;
-                UserMessage.ShowError(Properties.Resources.ResText_Warn_NoDateOfBirth);
-                return;
-            }
-
-            #region Check customer number
-            if (this.frmPatient.txtFirmBaseNo.TextLength > 0)
-            {
-                try
-                {
-                    int.Parse(this.frmPatient.txtFirmBaseNo.Text);
-                }
-                catch
-                {
-                    newValsPresenet = false;
-                    UserMessage.ShowError(OPUS.UI.Main.Properties.Resources.ResText_Warn_PatNoNotNumeric);
-                    return;
-                }
-
-                custNbr = "00000000" + this.frmPatient.txtFirmBaseNo.Text;
-                if (custNbr.Length > 8)
-                {
-                    custNbr = custNbr.Substring(custNbr.Length - 8, 8);
-                }
-            }
-            else
-            {
-                newValsPresenet = false;
-                UserMessage.ShowError(OPUS.UI.Main.Properties.Resources.ResText_Warn_NoCustomerNbr);
-                return;
-            }
-
-            #endregion
-
-            if (newValsPresenet)
-            {
-                frmInvoicingReferenceNumber frm = new frmInvoicingReferenceNumber(birthDate, custNbr);
-                if ((!frm.IsDisposed) && (DialogResult.OK == frm.ShowDialog()))
-                {
-                    if (bmActor.Position >= 0)
-                    {
-                        DataRowView rv = (DataRowView)bmActor.Current;
-
-                        if (rv.Row["InvoicingRefNo"] == DBNull.Value)
-                        {
-                            rv.Row["InvoicingRefNo"] = frm._refNo;
-                            _dirty = true;
-                        }
-                    }
-                }
-            }
-        }
         #endregion
         /// <summary>
         /// Checks if a patient can have guardians and altough if the role of the guardian can be selected.

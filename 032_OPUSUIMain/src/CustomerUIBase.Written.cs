@@ -1,0 +1,17 @@
+// Written from its callers: the common base of the customer cards (PatientUIBase, CustomerUI) stands nowhere in
+// the first commit. It is a main-actor screen (MainActorUI: the search, the SSN check, OKToSave) whose form is a
+// frmCustomerBase (CustomerUI reads frmCustomerBase.txtFirmBaseNo); everything else its callers override stands in
+// MainActorBaseUI.
+namespace OPUS.UI.Main
+{
+    public class CustomerUIBase : MainActorUI
+    {
+        /// <summary>
+        /// The card's form as the customer form base.
+        /// </summary>
+        internal frmCustomerBase frmCustomerBase
+        {
+            get { return (frmCustomerBase)frm; }
+        }
+    }
+}
