@@ -66,6 +66,7 @@ namespace OPUS.UI.Scheduler
         public DragType DragType { get; set; }
         public TimeSlot OriginalTimeSlot { get; set; }
         public TimeSlot DroppedTimeSlot { get; set; }
+        public System.Windows.Forms.DragDropEffects DragDropEffects { get; set; }
         public Cell DroppedOnCell { get; set; }
         public Column OriginalColumn { get; set; }
         public int OriginalEmployeeID { get; set; }

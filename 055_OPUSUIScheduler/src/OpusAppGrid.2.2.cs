@@ -5,10 +5,10 @@ using OPUS.BusinessLogic;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using System.Windows.Forms;
-using OPUS.UI.Scheduler.BusinessLogic;
-using OPUS.UI.Scheduler.DataSetTableAdapters;
+// stands nowhere: using OPUS.UI.Scheduler.BusinessLogic;
+// stands nowhere: using OPUS.UI.Scheduler.DataSetTableAdapters;
 using Infragistics.Win.UltraWinGrid;
-using OPUS.BusinessLogic.Data;
+// stands nowhere: using OPUS.BusinessLogic.Data;
 using System.Drawing.Printing;
 using System.Drawing.Design;
 using OPUS.Global;
@@ -317,7 +317,7 @@ namespace OPUS.UI.Scheduler
                 grfx.TranslateTransform(colRect.X, colRect.Y);
             }
 
-            OpusPaintBooking(false, colRect, _booking, grfx);
+            OpusPaintTimeSlot(false, colRect, _booking, grfx);
 
             grfx.EndContainer(container);
         }

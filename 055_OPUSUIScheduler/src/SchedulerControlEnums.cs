@@ -1,16 +1,18 @@
 // Written from their callers: the appointment grid's own enums, which stand nowhere in the first commit.
-// eTimeUnit's values are the row lengths in minutes (Cell.Minute multiplies the row number by them); the other values
+// eTimeUnit's values are the row lengths in five-minute rows (UIScheduler.timeUnit casts the planner's TimePeriod / 5 to it,
+// Cell.FiveMinRow multiplies the row number by it, the grid steps its 5-minute rows by it); `minute` is the
+// not-yet-read mark that UIScheduler.timeUnit tests for, so it takes no row length; the other values
 // are new (the grid and its menus only compare them and keep them in menu tags) and numbered in the order the callers
 // list their members.
 namespace OPUS.UI.Scheduler
 {
     public enum eTimeUnit
     {
-        minute = 1,
-        minutes05 = 5,
-        minutes10 = 10,
-        minutes15 = 15,
-        minutes30 = 30
+        minute = 0,
+        minutes05 = 1,
+        minutes10 = 2,
+        minutes15 = 3,
+        minutes30 = 6
     }
 
     public enum eDrawingStyle

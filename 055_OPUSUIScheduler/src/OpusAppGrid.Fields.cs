@@ -1,0 +1,304 @@
+// Written from their uses: the appointment grid's fields, properties and controls that its pieces (.2, .2.2, .3,
+// .5, .6) read and write and that stand nowhere in the first commit. Each has the type its uses require; the
+// controls are the ones InitializeComponent (OpusAppGrid.6.cs) creates.
+using System;
+using System.Drawing;
+using System.Runtime.InteropServices;
+using System.Windows.Forms;
+
+namespace OPUS.UI.Scheduler
+{
+    public partial class OpusAppGrid
+    {
+        #region Controls created by InitializeComponent
+        private System.Windows.Forms.VScrollBar vScrollBar1;
+        private OPUS.UI.General.OpusTextBox txtBooking;
+        private System.Windows.Forms.Timer timerToolTip;
+        private System.Windows.Forms.Timer timerRefresh;
+        private System.Windows.Forms.Timer timerHover;
+        #endregion
+
+        #region Fields
+        private Columns _columns = new Columns();
+        private Dates _dates = new Dates();
+        private Resources _resources = new Resources();
+        private int _colWidth;
+        private int _columnsPerDay;
+        private OPUSColours.BGColour _columnBackgroundColour;
+        private Font _fontHeaderToUse;
+
+        private TimeSlots _timeSlots = new TimeSlots();
+        private TimeSlots _bookings = new TimeSlots();
+        private TimeSlots _workingHours = new TimeSlots();
+        private TimeSlots _preBlocks = new TimeSlots();
+        private TimeSlots _selectedTimeSlots = new TimeSlots();
+        private Booking _searchBooking;
+
+        private Cell _activeCell = new Cell();
+        private Cell _prevActiveCell = new Cell();
+        private Cell _selStartCell = new Cell();
+        private Cell _selEndCell = new Cell();
+        private Cell _prevSelStartCell = new Cell();
+        private Cell _prevSelEndCell = new Cell();
+        private Cell _droppedOnCell = new Cell();
+
+        private DragType _dragType;
+        private TimeSlot _dragTimeSlot;
+        private TimeSlot _dragSourceTimeSlot;
+        private TimeSlot _dragOutSideSourceTimeSlot;
+        private Rectangle dragBoxFromMouseDown = Rectangle.Empty;
+        private DateTime _mouseDownTime;
+        private bool _allowResize = true;
+        private bool _allowTextEditor = true;
+        private bool _bBlocking;
+        private bool _bCtrlBooking;
+        private bool _ControlIsInitialized;
+        private bool _imageMode;
+        private System.Drawing.Imaging.ImageAttributes _ia;
+
+        private int _employeeID;
+        private int _businessID;
+        private bool _showPersonalAppBook;
+        private bool _showPersonalBookingsInResources;
+        private TimeSlots.BookingFilter _filterInUse;
+        private bool _privacy;
+        private bool _warningIfAppmtOutsideView = true;
+        private bool _displayTimeLine = true;
+        private bool _displayColumnFooter;
+        private bool _displayToolTipColumn = true;
+        private bool _displayToolTipColumnDates = true;
+        private bool _displayToolTipColumnHeaderDates = true;
+        private bool _displayToolTipTime = true;
+        private UIScheduler _objUI;
+
+        private Cursor MyNormalCursor = Cursors.Default;
+        private Cursor MyCopyCursor = Cursors.Default;
+        private Cursor MyScrollCursor = Cursors.Default;
+
+        private bool toolTipActivated;
+        private bool onHooverActivated;
+        private Rectangle rectToolTip = Rectangle.Empty;
+        private Rectangle _hoverRect = Rectangle.Empty;
+        private Rectangle _mouseHoverRect = Rectangle.Empty;
+        #endregion
+
+        #region Properties
+        public Columns Columns
+        {
+            get { return _columns; }
+        }
+
+        public Dates Dates
+        {
+            get { return _dates; }
+            set { _dates = value; }
+        }
+
+        public new Resources Resources
+        {
+            get { return _resources; }
+            set { _resources = value; }
+        }
+
+        public UIScheduler ObjUI
+        {
+            get { return _objUI; }
+            set { _objUI = value; }
+        }
+
+        /// <summary>First shown time; its five-minute row is the grid's first row (08:00 is row 97).</summary>
+        public Time MinRow
+        {
+            get { return _minTime; }
+            set
+            {
+                _minTime = value;
+                _minRow = value.FiveMinutesRow;
+            }
+        }
+
+        /// <summary>Last shown time; the row before its five-minute row is the grid's last row (24:00 is row 288).</summary>
+        public Time MaxRow
+        {
+            get { return _maxTime; }
+            set
+            {
+                _maxTime = value;
+                _maxRow = value.FiveMinutesRow - 1;
+            }
+        }
+
+        public eTimeUnit RowTime
+        {
+            get { return _rowTime; }
+            set { _rowTime = value; }
+        }
+
+        public eDateHeaderType DateHeaderType
+        {
+            get { return _dateHeaderType; }
+            set { _dateHeaderType = value; }
+        }
+
+        public Font FontBooking
+        {
+            get { return _fontBooking; }
+            set { _fontBooking = value; }
+        }
+
+        public Font FontHeader
+        {
+            get { return _fontHeader; }
+            set { _fontHeader = value; }
+        }
+
+        public bool DisplayResourceHeader
+        {
+            get { return _displayResourceHeader; }
+            set { _displayResourceHeader = value; }
+        }
+
+        public bool DisplayNotificationHeader
+        {
+            get { return _displayNotificationHeader; }
+            set { _displayNotificationHeader = value; }
+        }
+
+        public bool DisplayColumnFooter
+        {
+            get { return _displayColumnFooter; }
+            set { _displayColumnFooter = value; }
+        }
+
+        public bool DisplayTimeLine
+        {
+            get { return _displayTimeLine; }
+            set { _displayTimeLine = value; }
+        }
+
+        public TimeSlots.BookingFilter FilterInUse
+        {
+            get { return _filterInUse; }
+            set { _filterInUse = value; }
+        }
+
+        public bool Privacy
+        {
+            get { return _privacy; }
+            set { _privacy = value; }
+        }
+
+        public bool WarningIfAppmtOutsideView
+        {
+            get { return _warningIfAppmtOutsideView; }
+            set { _warningIfAppmtOutsideView = value; }
+        }
+
+        public bool ShowPersonalAppBook
+        {
+            get { return _showPersonalAppBook; }
+            set { _showPersonalAppBook = value; }
+        }
+
+        public bool ShowPersonalBookingsInResources
+        {
+            get { return _showPersonalBookingsInResources; }
+            set { _showPersonalBookingsInResources = value; }
+        }
+
+        public Booking SearchBooking
+        {
+            get { return _searchBooking; }
+            set
+            {
+                _searchBooking = value;
+                Invalidate();
+            }
+        }
+
+        public TimeSlots SelectedTimeSlots
+        {
+            get { return _selectedTimeSlots; }
+        }
+
+        public Cell ActiveCell
+        {
+            get { return _activeCell; }
+            set { _activeCell = value; }
+        }
+
+        public Cell SelStartCell
+        {
+            get { return _selStartCell; }
+            set { _selStartCell = value; }
+        }
+
+        public Cell SelEndCell
+        {
+            get { return _selEndCell; }
+            set { _selEndCell = value; }
+        }
+
+        /// <summary>The first shown five-minute row: the scroll bar's value (it starts at 1).</summary>
+        public int TopRow
+        {
+            get { return vScrollBar1.Value; }
+            set { vScrollBar1.Value = value; }
+        }
+
+        /// <summary>Pixels the drawing is shifted up by scrolling, as InitializeCoordinates translates it.</summary>
+        public int ImageY
+        {
+            get { return (vScrollBar1.Value - 1) * this._rowHeight5; }
+        }
+        #endregion
+
+        #region Handlers wired by InitializeComponent
+        // They stand nowhere; each does only what the grid's own uses of its timer and fields show.
+
+        // The tip shown by ShowToolTip is taken away after the timer's 5 seconds, as OnMouseMove takes it away.
+        private void timerToolTip_Tick(object sender, EventArgs e)
+        {
+            timerToolTip.Enabled = false;
+            Invalidate(rectToolTip);
+            toolTipActivated = false;
+        }
+
+        // OnMouseMove restarts the timer on each move; when the pointer has rested for the hover time, the hover
+        // area is kept (OnMouseMove ends the hover when the pointer leaves it). Showing the tip for that point
+        // (ShowToolTip(GetToolTipText(...))) waits with GetToolTipText in OpusAppGrid.5.Waiting.cs.
+        private void timerHover_Tick(object sender, EventArgs e)
+        {
+            timerHover.Stop();
+            _hoverRect = _mouseHoverRect;
+            onHooverActivated = true;
+        }
+
+        // Every 30 seconds the grid is painted anew (the time line moves).
+        private void timerRefresh_Tick(object sender, EventArgs e)
+        {
+            Invalidate();
+        }
+
+        // The column area shrinks or grows by the scroll bar's width: paint anew, as vScrollBar1_Scroll does.
+        private void vScrollBar1_VisibleChanged(object sender, EventArgs e)
+        {
+            Invalidate();
+        }
+        #endregion
+
+        #region Win32
+        [StructLayout(LayoutKind.Sequential)]
+        private class RECT
+        {
+            public int left;
+            public int top;
+            public int right;
+            public int bottom;
+        }
+
+        [DllImport("user32.dll")]
+        private static extern bool InvertRect(IntPtr hDC, RECT lprc);
+        #endregion
+    }
+}
