@@ -144,5 +144,18 @@ namespace UIScheduler.Tests
                 Assert.False(CheckDate(form, start.AddDays(7)));      // the occurrences are made
             }
         }
+
+        // The grid's cells count rows in the planner's time unit: with 15-minute rows (a planner TimePeriod of 15,
+        // which UIScheduler.timeUnit turns into 15 / 5), row 34 starts at 08:30.
+        [Fact]
+        public void GridCellRowMapsToTimeOfDay()
+        {
+            Cell cell = new Cell(34, 1, (eTimeUnit)(15 / 5), new DateTime(2024, 3, 4), null);
+
+            Assert.Equal(eTimeUnit.minutes15, cell.TimeUnit);
+            Assert.Equal(102, cell.FiveMinRow);
+            Assert.Equal(8, cell.Hour);
+            Assert.Equal(30, cell.Minute);
+        }
     }
 }
