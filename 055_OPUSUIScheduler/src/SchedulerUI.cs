@@ -4,10 +4,10 @@ using OPUS.Global;
 using OPUS.Data.Main;
 using OPUS.Main;
 using OPUS.Data.Scheduler;
-using OPUS.HelpClasses;
+// stands nowhere: using OPUS.HelpClasses;
 using OPUS.BusinessLogic;
 using OPUS.UI.General;
-using OPUS.UI.General.DataSources;
+// stands nowhere: using OPUS.UI.General.DataSources;
 using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win;
 using Infragistics.Win.UltraWinToolbars;
@@ -16,15 +16,15 @@ using System.Data;
 using System.Collections.Generic;
 using OPUS.Data;
 using OPUS.UI.Main.Communication;
-using OPUS.Data.Reporting;
-using OPUS.Reporting;
+// stands nowhere: using OPUS.Data.Reporting;
+// stands nowhere: using OPUS.Reporting;
 using OPUS.UI.Main;
 using OPUS.UI.Main.Properties;
 
 
 namespace OPUS.UI.Scheduler
 {
-    using OPUS.ExtensionMethods;
+    // stands nowhere: using OPUS.ExtensionMethods;
 
     public partial class SchedulerUI:BaseUI
     {
