@@ -22,8 +22,9 @@ namespace OPUS.UI.Scheduler
         public event OpusAppMouseEvent MouseUpInAppHeader;
         public event OpusAppMouseEvent MouseUpInColumnHeader;
         public event OpusAppMouseEvent MouseUpInGridArea;
-        public event OpusAppMouseEvent MouseUpInTimeArea;
+        public event MouseEventHandler MouseUpInTimeArea;
         public event MouseEventHandler MouseDownInTimeArea;
+        public event MouseEventHandler MouseDownInAppHeader;
         public event OpusAppGridSelectionChanged DoubleClickInGridArea;
         public event OpusAppGridSelectionChanged GridSelectionChanged;
         public event OpusAppNavigate NavigateOutsideOfCurrentSelection;

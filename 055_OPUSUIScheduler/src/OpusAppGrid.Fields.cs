@@ -251,6 +251,88 @@ namespace OPUS.UI.Scheduler
         {
             get { return (vScrollBar1.Value - 1) * this._rowHeight5; }
         }
+
+        // Set by the forms that hold the grid (frmScheduler's InitializeComponent).
+        private TimeSlots _greyAreas = new TimeSlots();
+        private bool _greyMark;
+
+        public TimeSlots Bookings
+        {
+            get { return _bookings; }
+            set { _bookings = value; }
+        }
+
+        public TimeSlots WorkingHours
+        {
+            get { return _workingHours; }
+            set { _workingHours = value; }
+        }
+
+        public TimeSlots PreBlocks
+        {
+            get { return _preBlocks; }
+            set { _preBlocks = value; }
+        }
+
+        public TimeSlots GreyAreas
+        {
+            get { return _greyAreas; }
+            set { _greyAreas = value; }
+        }
+
+        public bool GreyMark
+        {
+            get { return _greyMark; }
+            set { _greyMark = value; }
+        }
+
+        public bool IsScrollBarVisible
+        {
+            get { return vScrollBar1.Visible; }
+            set { vScrollBar1.Visible = value; }
+        }
+
+        public int EmployeeID
+        {
+            get { return _employeeID; }
+            set { _employeeID = value; }
+        }
+
+        public int BusinessID
+        {
+            get { return _businessID; }
+            set { _businessID = value; }
+        }
+
+        public OPUSColours.BGColour ColumnBackgroundColour
+        {
+            get { return _columnBackgroundColour; }
+            set { _columnBackgroundColour = value; }
+        }
+
+        public bool AllowDrag
+        {
+            get { return _allowDrag; }
+            set { _allowDrag = value; }
+        }
+
+        public bool AllowResize
+        {
+            get { return _allowResize; }
+            set { _allowResize = value; }
+        }
+
+        public bool AllowTextEditor
+        {
+            get { return _allowTextEditor; }
+            set { _allowTextEditor = value; }
+        }
+
+        public int MilliSecondsToStartDrag
+        {
+            get { return _millisecondsToStartDrag; }
+            set { _millisecondsToStartDrag = value; }
+        }
         #endregion
 
         #region Handlers wired by InitializeComponent
