@@ -1198,27 +1198,6 @@ ERR_SS_RightClick:
         End Try
     End Sub
 
-    Private Sub DisableSveaFinansExport()
-        ' This only ever disables the export button and never re-enables it.
-        If GlbExportInvoicePerBusinessLicense OrElse GlbExportInvoicePerOrganisationLicense Then
-            Dim opusInstance As OPUS.Global.OpusGlobal = OPUS.Global.OpusGlobal.Instance()
-            If (opusInstance.Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Endre) AndAlso OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser) OrElse opusInstance.Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Administrere) Then
-                Dim controller As Object = New OPUS.BusinessLogic.Controllers.SveaFinansController()
-                Dim sveaFinansExport As Boolean
-                ' The second argument is True under a business license and False under an
-                ' organisation license.
-                If GlbExportInvoicePerBusinessLicense Then
-                    sveaFinansExport = controller.IsSveaFinansExportEnabled(opusInstance.ActiveBusiness.ActorID, True)
-                ElseIf GlbExportInvoicePerOrganisationLicense Then
-                    sveaFinansExport = controller.IsSveaFinansExportEnabled(opusInstance.ActiveBusiness.ActorID, False)
-                End If
-                If sveaFinansExport Then
-                    cmdExport.Enabled = False
-                End If
-            End If
-        End If
-    End Sub
-
     Private Function CanExportInvoices(businessId As Integer, invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
         Dim invoicesMissingOcr = GetInvoicesMissingOcr(invoices)
         ' Settings are read only when some invoice lacks an OCR reference, and they must then
@@ -1326,11 +1305,6 @@ ERR_SS_RightClick:
             End If
         End If
     End Sub
-
-    Private Function IsExportedToSvea(ByVal invoiceId As Integer)
-        Dim isInvoiceExported = (New OPUS.BusinessLogic.Controllers.SveaFinansController).IsInvoiceExportedToSvea(invoiceId)
-        Return isInvoiceExported
-    End Function
 
     ''' <summary>
     ''' The order is deleted at Svea Finans first. Local data is touched only if that succeeds. On

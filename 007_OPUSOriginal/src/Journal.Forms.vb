@@ -104,53 +104,6 @@ Imports vb = Microsoft.VisualBasic
 
 Partial Public Class Journal
 
-    ' From Journal.12.vb; waits for: Type 'Kostnadsoverslag' is not defined.
-    Private Sub ShowKostnadsoverslag()
-        Dim iIndex As Integer
-        Dim idStr As String = ""
-        Dim i, idValue As Integer
-        Dim bFound As Boolean
-        Try
-            'Sjekkes om det kommer en treff til at valgte er en masterlinje?
-            For Each row As DataGridViewRow In DV.Rows
-                If row.Tag = True Then
-                    bFound = True
-                    Exit For
-                End If
-            Next
-            If Not bFound Then
-                'Hvis ikke, hent data fra valgte rad
-                SelectGridRows()
-            End If
-            For iIndex = 0 To Me.DV.Rows.Count - 1
-                'Henter informasjon om valgt rad
-                If Me.DV.Rows(iIndex).Tag = True Then
-                    bFound = True
-                    'Henter inne record_id
-                    idValue = CInt(Val(Me.DV.Rows(iIndex).Cells(JOURNAL1.SSCol.ID).Value))
-                    If i = 0 Then
-                        idStr = "(" & idValue
-                    Else
-                        idStr = idStr & "," & idValue
-                    End If
-                    i = i + 1
-                End If
-            Next iIndex
-            idStr = idStr & ")"
-            'Start visning av kostnadsoverslag
-            OPUS.BusinessLogic.PerformanceLogger.Instance.LogPerformance("Prepare form", "Start", "ShowKostnadsoverslag")
-            Dim objCostEstimate As New Kostnadsoverslag
-            objCostEstimate.strID = idStr
-            ' The feature is ended before ShowDialog, so the logged time covers preparing the form
-            ' but not the time the dialog is open.
-            OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureEnded("ShowKostnadsoverslag")
-            objCostEstimate.ShowDialog()
-
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
-    End Sub
-
     ' From Journal.18.vb; waits for: Type 'frmMottKjeveorto' is not defined.
     ''' <summary>
     ''' Asks for the orthodontic contract, adds a child journal line with code 29371, and stores the

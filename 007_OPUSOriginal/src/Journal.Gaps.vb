@@ -7307,21 +7307,6 @@ Partial Public Class Journal
         End Try
     End Sub
 
-    ' From Journal.frm.4.vb; waits for: 'PrintSv3Reports' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuPrintSv3FormFi_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Try
-            Dim treatmentId As Integer = CInt(objJr.rs.Fields("RefTBID").Value)
-
-            ' Modern reports are used only when the UI language is Swedish.
-            Dim modernReports As Boolean = Threading.Thread.CurrentThread.CurrentUICulture.TwoLetterISOLanguageName.Equals("sv")
-
-            PrintSv3Reports(treatmentId, modernReports, Nothing, Nothing)
-            GLBLong = 0
-        Catch ex As Exception
-            VisErr(Me, ex, "Journal.mnuPrintSv3FormFi_Click")
-        End Try
-    End Sub
-
     ' From Journal.frm.vb; waits for: 'GetShortText' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Deletes or cancels the current row of objJr.rs. Each check either exits without touching the

@@ -163,4 +163,18 @@ Partial Public Class Journal
     End Function
 
 
+
+    Private Sub mnuPrintSv3FormFi_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Dim treatmentId As Integer = CInt(objJr.rs.Fields("RefTBID").Value)
+
+            ' Modern reports are used only when the UI language is Swedish.
+            Dim modernReports As Boolean = Threading.Thread.CurrentThread.CurrentUICulture.TwoLetterISOLanguageName.Equals("sv")
+
+            PrintSv3Reports(treatmentId, modernReports, Nothing, Nothing)
+            GLBLong = 0
+        Catch ex As Exception
+            VisErr(Me, ex, "Journal.mnuPrintSv3FormFi_Click")
+        End Try
+    End Sub
 End Class

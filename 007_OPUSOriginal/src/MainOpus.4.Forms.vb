@@ -23,19 +23,6 @@ Partial Module MainOpus
         dlg.Show()
     End Sub
 
-    Public Sub StartReseptutskrift()
-
-        Dim dlg As New Reseptutskrift
-
-        If GLBPID > 0 Then
-            dlg.ShowDialog()
-            dlg = Nothing
-        Else
-            UserMessage.ShowWarning(LoadResString(404)) 'Velg pasient først!
-            Exit Sub
-        End If
-    End Sub
-
     Public Sub StartNotatblokk()
 
         Dim dlg As New Notatblokk
@@ -50,10 +37,6 @@ Partial Module MainOpus
         dlg.ShowDialog()
 
         dlg = Nothing
-    End Sub
-
-    Public Sub StartInngGiro()
-        OpenMDIChild(New InngGiro2())
     End Sub
 
     Public Sub CheckExaminationInterval()

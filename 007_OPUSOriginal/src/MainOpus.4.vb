@@ -309,4 +309,21 @@ Partial Public Module MainOpus
         rs.Close()
 
     End Sub
+
+    Public Sub StartReseptutskrift()
+
+        Dim dlg As New Reseptutskrift
+
+        If GLBPID > 0 Then
+            dlg.ShowDialog()
+            dlg = Nothing
+        Else
+            UserMessage.ShowWarning(LoadResString(404)) 'Velg pasient først!
+            Exit Sub
+        End If
+    End Sub
+
+    Public Sub StartInngGiro()
+        OpenMDIChild(New InngGiro2())
+    End Sub
 End Module

@@ -477,4 +477,25 @@ L0:
 
 
 
+
+    Public Function BehGruppeUserBin(ByVal Option1 As String) As String
+        'UPGRADE_WARNING: On Error GoTo L0 has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="2EED02CB-5C0E-4DC1-AE94-4FAA3A30F51A"'
+        On Error GoTo L0
+        Select Case Option1
+            Case "01"
+                Return "Kjeveortoped"
+            Case "02"
+                Return "Tannpleier"
+            Case "04"
+                Return "Assistent"
+            ' Any unlisted code, including an empty one, maps to "Tannlege".
+            Case Else
+                Return "Tannlege"
+        End Select
+
+L0:
+        VisErr("BehGruppeUserBin")
+        Return ""
+
+    End Function
 End Module

@@ -141,4 +141,116 @@ Ungódig:
     End Sub
 
 
+
+    ''' <summary>
+    ''' Same voiding as ResetNoTRLinjer, but keyed on TSID. There is no check for collective
+    ''' invoices.
+    ''' </summary>
+    Public Sub ResetNoTSLinjer(ByVal ID As Integer)
+        On Error GoTo VisFeil
+        Dim AdoCon As ADODB.Connection
+        Dim rs As ADODB.Recordset
+        Dim strSQL As String
+        Dim lngTSID As Integer
+
+        lngTSID = IkkeNullTall(sqlGet("SELECT TSID FROM Journal WHERE ID = " & ID, True, Nothing))
+        If lngTSID = 0 Then
+            UserMessage.ShowWarning("Fant ikke journalposten")
+            Exit Sub
+        End If
+
+        AdoCon = New ADODB.Connection
+        AdoCon.ConnectionString = UpgradeSupport.AdoCon.ConnectionString
+        AdoCon.Open()
+        AdoCon.BeginTrans()
+        rs = New ADODB.Recordset
+        strSQL = "SELECT * FROM Journal WHERE TSID = " & lngTSID & " ORDER BY ID"
+        rs.Open(strSQL, AdoCon, adOpenDynamic, adLockOptimistic)
+        Do While Not rs.EOF
+            If rs.Fields("kode").Value = 22301 Or rs.Fields("kode").Value = 22304 Then
+                rs.Fields("kode").Value = 0
+                rs.Fields("Tekst").Value = "Slettet: " & rs.Fields("Tekst").Value
+                rs.Fields("Hon").Value = System.DBNull.Value
+                rs.Fields("FKHon").Value = System.DBNull.Value
+            Else
+                If rs.Fields("ID").Value <> ID Then
+                    rs.Fields("TSID").Value = System.DBNull.Value
+                End If
+            End If
+            rs.Update()
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        rs = Nothing
+        AdoCon.CommitTrans()
+        AdoCon.Close()
+        AdoCon = Nothing
+        Exit Sub
+VisFeil:
+        errMod.VisErr("Norsk.ResetNoTSLinjer")
+        On Error Resume Next
+        AdoCon.RollbackTrans()
+        AdoCon.Close()
+        AdoCon = Nothing
+    End Sub
+
+    Public Sub ResetNoTRLinjer(ByVal ID As Integer)
+        On Error GoTo VisFeil
+        Dim AdoCon As ADODB.Connection
+        Dim rs As ADODB.Recordset
+        Dim strSQL As String
+        Dim lngTVRID As Integer
+
+        ' Settlements already on a collective invoice are refused before anything is changed.
+        Dim b1 As Boolean = IkkeNullBool(sqlGet("SELECT Fakturert FROM Journal WHERE TVRID = " & ID & " AND PID = " & FinnTVRPID(-32000), True, Nothing))
+        If b1 Then
+            UserMessage.ShowInformation("Kan ikke slette oppgjør som er del av en samleregning")
+            Exit Sub
+        End If
+
+        lngTVRID = IkkeNullTall(sqlGet("SELECT TVRID FROM Journal WHERE ID = " & ID, True, Nothing))
+        ' A missing or null TVRID gives 0 and ends the sub quietly, without a message.
+        If lngTVRID = 0 Then Exit Sub
+
+        AdoCon = New ADODB.Connection
+        AdoCon.ConnectionString = UpgradeSupport.AdoCon.ConnectionString
+        AdoCon.Open()
+        ' All row changes commit together. An error in any row rolls them all back.
+        AdoCon.BeginTrans()
+        rs = New ADODB.Recordset
+        strSQL = "SELECT * FROM Journal WHERE TVRID = " & lngTVRID & " ORDER BY ID"
+        rs.Open(strSQL, AdoCon, adOpenDynamic, adLockOptimistic)
+        Do While Not rs.EOF
+            ' Settlement lines (32000/32001) stay in the journal. They are voided with kode 0, a
+            ' "Slettet: " text prefix and null amounts, so the record remains visible.
+            If rs.Fields("kode").Value = 32000 Or rs.Fields("kode").Value = 32001 Then
+                rs.Fields("kode").Value = 0
+                rs.Fields("Tekst").Value = "Slettet: " & rs.Fields("Tekst").Value
+                rs.Fields("Hon").Value = System.DBNull.Value
+                rs.Fields("FKHon").Value = System.DBNull.Value
+            Else
+                ' The line the user picked keeps its TVRID. Every other line is detached from the
+                ' settlement.
+                If rs.Fields("ID").Value <> ID Then
+                    rs.Fields("TVRID").Value = System.DBNull.Value
+                End If
+            End If
+            rs.Update()
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        rs = Nothing
+        AdoCon.CommitTrans()
+        AdoCon.Close()
+        AdoCon = Nothing
+        Exit Sub
+VisFeil:
+        errMod.VisErr("Norsk.ResetNoTRLinjer")
+        ' Resume Next lets rollback and close run even when the connection never opened or the
+        ' transaction never began.
+        On Error Resume Next
+        AdoCon.RollbackTrans()
+        AdoCon.Close()
+        AdoCon = Nothing
+    End Sub
 End Module

@@ -604,10 +604,6 @@ ErrorHandler:
         SkrivNoTrygdSoknadYrkesskade(0)
     End Sub
 
-    Sub PrintIA052210() Implements BusinessLogic.Interfaces.IClassicService.PrintIA052210
-        SkrivNoTrygdSoknadStonadBidrag(0)
-    End Sub
-
     ''' <summary>
     ''' Forwards to SjekkPasient. The ByRef counters receive its results. The text, flag and two
     ''' counters it also fills are locals here and are dropped.
@@ -722,97 +718,6 @@ ErrorHandler:
         Call Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
-    Function StartDentiGroup(ByVal handle As Integer) As Boolean Implements BusinessLogic.Interfaces.IClassicService.StartDentiGroup
-        Svensk.StartDGXL(handle)
-    End Function
-
-    ''' <summary>
-    ''' Also sets GlbCtakt the same way: False for an empty path, True otherwise. It is left
-    ''' unchanged after an error.
-    ''' </summary>
-    Function GetCTaktPath() As String Implements BusinessLogic.Interfaces.IClassicService.GetCTaktPath
-        Try
-            Dim tmpPath As String = modCtakt.CtaktExe()
-            If tmpPath = "" Then
-                GlbCtakt = False
-            Else
-                GlbCtakt = True
-            End If
-            Return tmpPath
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Also sets GlbDenTool: False for an empty path, True otherwise. After an error the flag is
-    ''' left unchanged and Nothing is returned.
-    ''' </summary>
-    Function GetDenToolPath() As String Implements BusinessLogic.Interfaces.IClassicService.GetDenToolPath
-        Try
-            Dim tmp As String = Dentool.DenToolPath()
-            If tmp = "" Then
-                GlbDenTool = False
-            Else
-                GlbDenTool = True
-            End If
-            Return tmp
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Deletes one journal row by ID after two confirmations. Each deletion is counted per day in
-    ''' the registry.
-    ''' </summary>
-    Sub DeleteRowFromRecord() Implements BusinessLogic.Interfaces.IClassicService.DeleteRowFromRecord
-        Try
-            If UI.General.UserMessage.ShowQuestion(LoadResString(2484) & vbCrLf & LoadResString(2485)) = System.Windows.Forms.DialogResult.Yes Then
-                Dim NewCode As Short
-                Dim NewMSg As Double
-                Dim CMsg As String
-                Dim JID As Integer
-
-                ' The counter is kept under Ret\System, keyed by today's OLE Automation day
-                ' number. Each new day starts from the default "0".
-                NewCode = GetSetting("Ret", "System", CLng(Today.ToOADate), "0")
-
-
-                ' Example: with pubCID "7" the prompt shows 14, and the only accepted answer is 14
-                ' times today's whole day number. Non-numeric input fails the Double conversion
-                ' and ends in VisErr.
-                NewMSg = InputBox(LoadResString(2486) & vbCrLf & vbCrLf & LoadResString(2487) & (Val(pubCID) * 2))
-                If NewMSg <> (Val(pubCID) * 2) * DateValue(VB6.Format(Now, "Short Date")).ToOADate Then
-                    UI.General.UserMessage.ShowWarning(LoadResString(2492))
-                    Exit Sub
-                End If
-
-                CMsg = InputBox(LoadResString(2488), LoadResString(2489))
-                If CMsg = "" Then Exit Sub
-
-                ' Only a numeric ID leads to the DELETE. The counter and GLBJrOppdatert are
-                ' updated only after it has run.
-                If IsNumeric(CMsg) Then
-                    JID = CMsg
-                    modODBC.sqlExecute("DELETE FROM Journal WHERE ID = " & JID, 0, True)
-                    NewCode = NewCode + 1
-                    SaveSetting("Ret", "System", CLng(Today.ToOADate), NewCode)
-                    UI.General.UserMessage.ShowInformation(LoadResString(2490))
-                    GLBJrOppdatert = 0
-                Else
-                    UI.General.UserMessage.ShowWarning(LoadResString(2491))
-
-                End If
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-
-    End Sub
-
     ''' <summary>
     ''' Sends the close message "X" to the program named in the first link. Digident is stopped
     ''' through its own routine, and names not listed are ignored.
@@ -889,18 +794,6 @@ ErrorHandler:
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Loads the X-ray link settings and returns their result, or an empty string after an error.
-    ''' </summary>
-    Function IniImagingSoftware() As String Implements BusinessLogic.Interfaces.IClassicService.IniImagingSoftware
-        Try
-            Return LoadGlbXRayLinks()
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return ""
-        End Try
-    End Function
-
     Function GetDentalCompensationSumTVR2008(ByVal ingKarens As Double, ByVal karens As Double) As Double Implements BusinessLogic.Interfaces.IClassicService.GetDentalCompensationSumTVR2008
         Return GetCompensationSumTVR2008(ingKarens, karens)
     End Function
@@ -913,47 +806,5 @@ ErrorHandler:
     End Function
 
 
-    ''' <summary>
-    ''' Reads the terminal client name from the registry under OPUS\CAT\Client. When TestCAT fails,
-    ''' the user gets a critical message titled with that name, and nothing is thrown.
-    ''' </summary>
-    Sub IniCAT() Implements BusinessLogic.Interfaces.IClassicService.IniCAT
-        Try
-            Dim sTypProg As String
-            sTypProg = GetSetting("OPUS", "CAT", "Client", "")
-            If Not TestCAT(sTypProg) Then
-                MsgBox("Problem starting " & sTypProg & " Client" & vbCrLf & _
-                       "Check payment terminal settings for this computer", MsgBoxStyle.Critical, sTypProg)
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-    End Sub
 
-    ''' <summary>
-    ''' SIE XML is reported only for the president economy type. For every other type, and after any
-    ''' error, the answer is False.
-    ''' </summary>
-    Public Function GetUsingOfSIEXML() As Boolean Implements BusinessLogic.Interfaces.IClassicService.GetUsingOfSIEXML
-
-        Try
-            Dim usingOfSie As Boolean = False
-            If IsEconomyTypePresident() Then
-                Dim Accounts As New clsAccounts
-                ' The accounting settings are loaded for the current pubCID before SieXML is read.
-                Accounts.GetByAccountingID(pubCID)
-                usingOfSie = Accounts.SieXML
-            End If
-            Return usingOfSie
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return False
-        End Try
-
-    End Function
-
-
-    Sub OpenDentool() Implements BusinessLogic.Interfaces.IClassicService.OpenDentool
-        StartDenTool(0)
-    End Sub
 End Class

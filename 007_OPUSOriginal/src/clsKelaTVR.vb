@@ -302,4 +302,101 @@ ErrorHandler:
         GetSpecialistArea = ""
     End Function
 
+
+    ''' <summary>
+    ''' Prints each SV3 form that is linked through Sv3TreatmentId to a treatment, visit or X-ray on
+    ''' this form. It needs KelaID to be set.
+    ''' </summary>
+    Private Sub PrintKela_SV3()
+        Try
+            Dim ADOComp As ADODB.Recordset
+            Dim ADOTrt As ADODB.Recordset
+            Dim ADOXRay As ADODB.Recordset
+            Dim ADOJournal As ADODB.Recordset
+            Dim lngTid As New List(Of Integer)
+            Dim alSv3Form_ID As New List(Of Integer)
+
+            ' Initially print the Sv3 form
+            Dim sv3TreatmentFilter = Sv3TreatmentIdFilter.HasSv3Connection
+
+            ' Get all Sv3-Forms that need to be printed
+            Dim intTreatmentID As Integer
+
+            ADOComp = New ADODB.Recordset()
+            ADOComp.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            ADOComp.Open(GetKela126TreatmentSQLString(lngKelaID, True, sv3TreatmentFilter), AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+            ' The client cursor is detached after fetching, so the rows stay readable without the
+            ' connection.
+            ADOComp.ActiveConnection = Nothing
+            Do Until ADOComp.EOF
+                intTreatmentID = CInt(ADOComp.Fields("Sv3TreatmentId").Value)
+                lngTid.Add(intTreatmentID)
+                ADOComp.MoveNext()
+            Loop
+
+            ADOComp.Close()
+            ADOTrt = New ADODB.Recordset
+            ADOTrt.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            ADOTrt.Open(GetKela126VisitSQLString(lngKelaID, sv3TreatmentFilter), AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+            ADOTrt.ActiveConnection = Nothing
+            Do Until ADOTrt.EOF
+                intTreatmentID = CInt(ADOTrt.Fields("Sv3TreatmentId").Value)
+                lngTid.Add(intTreatmentID)
+                ADOTrt.MoveNext()
+            Loop
+
+            ADOTrt.Close()
+            ADOXRay = New ADODB.Recordset
+            ADOXRay.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            ADOXRay.Open(GetKela126XRaySQLString(lngKelaID, True, sv3TreatmentFilter), AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+            ADOXRay.ActiveConnection = Nothing
+            Do Until ADOXRay.EOF
+                intTreatmentID = CInt(ADOXRay.Fields("Sv3TreatmentId").Value)
+                lngTid.Add(intTreatmentID)
+                ADOXRay.MoveNext()
+            Loop
+            ADOXRay.Close()
+
+            Dim OpusGlobal As OPUS.Global.OpusGlobal = OPUS.Global.OpusGlobal.Instance
+            Dim ds As DataSet
+            Dim intSv3TreatmentID As Integer
+            Dim intFormID As Integer
+
+            ' One treatment ID can appear in more than one of the three lists. Each is still
+            ' looked up, but a form ID is kept only once, so every SV3 form prints a single time.
+            For Each intSv3TreatmentID In lngTid
+                ds = OpusGlobal.DentalWebService.GetSv3TreatmentFiById(intSv3TreatmentID, 0)
+                If ds.Tables(0).Rows.Count >= 1 Then
+                    intFormID = ds.Tables(0).Rows(0)("FiSv3Form_ID")
+                    If Not alSv3Form_ID.Contains(intFormID) Then
+                        alSv3Form_ID.Add(intFormID)
+                    End If
+                End If
+            Next
+
+            ' No connected SV3 form was found, so the Journal query and the printing are skipped.
+            If alSv3Form_ID.Count < 1 Then
+                Exit Sub
+            End If
+
+            ADOJournal = New ADODB.Recordset()
+            ADOJournal.Open("SELECT distinct FaktId, BetId FROM Journal WHERE Sv3TreatmentId is not null and TVRID = " & lngKelaID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+            If ADOJournal.EOF AndAlso Debugger.IsAttached Then
+                Debugger.Break()
+            End If
+
+            ' Only the first Journal row is read, so one FaktId and BetId pair goes to every SV3
+            ' form printed below. A NULL column is passed as Nothing.
+            ADOJournal.MoveFirst()
+            Dim FaktId As Integer? = If(IsDBNull(ADOJournal.Fields("FaktId").Value), Nothing, ADOJournal.Fields("FaktId").Value)
+            Dim BetId As Integer? = If(IsDBNull(ADOJournal.Fields("BetId").Value), Nothing, ADOJournal.Fields("BetId").Value)
+
+            ' Print each Sv3
+            For Each intFormID In alSv3Form_ID
+                PrintSv3Reports(intFormID, bPrintInSwedish, FaktId, BetId)
+            Next
+        Catch ex As Exception
+            ErrMod.VisErr(ex, "clsKelaTVR.PrintKela_SV3")
+        End Try
+    End Sub
 End Class

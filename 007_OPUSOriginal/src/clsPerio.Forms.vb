@@ -2,12 +2,6 @@
 Imports OPUS.[Global]
 
 Partial Class clsPerio
-    ''' <summary>
-    ''' Must be assigned before an insert can fire. PerioComponent_PerioInserted calls Lagre on it,
-    ''' and a Nothing here only shows up as a non-zero Err.Number that keeps bSaved False.
-    ''' </summary>
-    Public refFrmJrLinje As frmJrLinje
-
     Private Sub PerioComponent_PerioInserted(ByVal lngPerioID As Integer) Handles PerioComponent.PerioInserted
         ' This handler covers only the audit write. If the audit write fails, the journal and
         ' Snomed steps are skipped and bSaved stays False.

@@ -9,6 +9,11 @@ Partial Public Class clsPerio
     Private WithEvents PerioComponent As clsUOPeriodontal
     Private WithEvents PerioBuisnessLayer As BPerios
     ''' <summary>
+    ''' Must be assigned before an insert can fire. PerioComponent_PerioInserted calls Lagre on it,
+    ''' and a Nothing here only shows up as a non-zero Err.Number that keeps bSaved False.
+    ''' </summary>
+    Public refFrmJrLinje As frmJrLinje
+    ''' <summary>
     ''' Only PerioComponent_PerioInserted sets this to True, and only when the journal save and
     ''' Snomed update both raised no error. Nothing in this class sets it back to False, so it stays
     ''' True for the life of the instance.

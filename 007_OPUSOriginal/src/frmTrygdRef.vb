@@ -101,4 +101,35 @@ Partial Friend Class frmTrygdRef
 
     Dim bAllowToChange As Boolean
 
+
+	Private Sub HentTK(ByRef ID As Integer)
+		Dim RS As ADODB.Recordset
+		
+		RS = New ADODB.Recordset
+		' An ID of zero or less leaves the fields unchanged.
+		If ID > 0 Then
+            RS.Open("Select Navn,Adr1,Adr2,Postnr, FKNr from Pasient where ID=" & ID, AdoCon, _
+                    ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+
+            If Not RS.EOF Then
+                ' Egenandel is consumed here, so each cmdGet2 pick fills the exemption office
+                ' once.
+                If Not Egenandel Then
+                    sTKNr = DataKonv.IkkeNull(RS.Fields("FKNR").Value)
+                    lnavn.Text = DataKonv.IkkeNull(RS.Fields("Navn").Value)
+                    lAdr1.Text = DataKonv.IkkeNull(RS.Fields("Adr1").Value)
+                    lAdr2.Text = DataKonv.IkkeNull(RS.Fields("Adr2").Value)
+                    lPostnr.Text = DataKonv.IkkeNull(RS.Fields("Postnr").Value)
+                    lPoststed.Text = POST.FinnPoststed(RS.Fields("Postnr").Value)
+                Else
+                    txtEgenandelTK.Text = DataKonv.IkkeNull(RS.Fields("Navn").Value)
+                    Egenandel = False
+                End If
+            Else
+                UserMessage.ShowError(Me, LoadResString(3851))
+            End If
+            RS.Close()
+        End If
+        RS = Nothing
+	End Sub
 End Class

@@ -321,4 +321,42 @@ ErrHandler:
         TestCAT = False
         VisErr("TestCAT")
     End Function    '** TestCAT modCAT
+
+    ''' <summary>
+    ''' Returns "OK" only when a new Spectra instance is idle; a busy terminal, any other type or an
+    ''' error gives an empty string.
+    ''' </summary>
+    Function ReportCAT(ByVal CATType As Short, ByVal lShop As Integer, ByVal lCashier As Integer, ByVal lType As Integer, ByVal lHeapIndex As Integer) As String
+
+        On Error GoTo ErrHandler
+
+        ReportCAT = ""
+
+        Dim spectra As New OpusSpectra
+        Select Case CATType
+            ' Here CATType 1 means Spectra. In RegCAT, GLBPayTerminalType 2 is Spectra and 1 is
+            ' PosPay, so the two numberings are not interchangeable.
+            Case 1 'Spectra
+                'Check if it is on-line
+                If spectra.State = OpusSpectra.StateType.scoIdle Then
+                    spectra.LocSite = GLBPayTerminalShopID
+                    spectra.Cashier = VB6.Format(lCashier, "000")
+                    ReportCAT = "OK"
+                Else
+                    ReportCAT = ""
+                End If
+            Case Else
+                ReportCAT = ""
+        End Select
+
+
+        spectra = Nothing
+
+
+        Exit Function
+
+ErrHandler:
+        VisErr("CreateReportCAT")
+
+    End Function    '** CreateReportCAT modCAT
 End Module

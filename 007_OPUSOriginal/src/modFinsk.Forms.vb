@@ -59,14 +59,6 @@ Partial Module modFinsk
         rptFiSV3_1015.SetSubReport(subReportSVCard)
     End Sub
 
-    Function GetCorrectFiKelaSV127ReportVersion(journalDate As Date) As Sv127Report
-        If journalDate > FromDateToUseKelaReportVersion0117 Then
-            Return New rptFiKelaSV127_0117
-        Else
-            Return New rptFiKelaSV127
-        End If
-    End Function
-
     Public Function GetCorrectFiKelaSV3SHSReportVersion(journalDate As Date)
         If journalDate > FromDateToUseKelaReportVersion1015 Then
             Return New rptFiKelaSV3SHS_1015 With {

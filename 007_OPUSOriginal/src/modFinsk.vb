@@ -1667,4 +1667,12 @@ ErrHandler:
 #End Region
 
 
+
+    Function GetCorrectFiKelaSV127ReportVersion(journalDate As Date) As Sv127Report
+        If journalDate > FromDateToUseKelaReportVersion0117 Then
+            Return New rptFiKelaSV127_0117
+        Else
+            Return New rptFiKelaSV127
+        End If
+    End Function
 End Module

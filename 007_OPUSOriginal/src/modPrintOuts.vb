@@ -33,4 +33,38 @@ Partial Public Module modPrintOuts
 
 
 
+
+  Public Sub PrintTechnicalScheme()
+    Dim sSQL As String
+    Dim rs As ADODB.Recordset
+
+
+    sSQL = "SELECT RefTBID FROM Journal WHERE Kode IN (" & 32100 & ") AND PID = " & GLBPID
+    rs = New ADODB.Recordset
+    rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+    Dim FrmTecnic As New frm_Tekniker
+    If rs.EOF = False Then
+      While rs.EOF = False
+
+
+        If (rs.Fields("RefTBID").Value <> 0) Then
+
+          ' The form is set to Nothing after each print, and this check then builds a new one, so
+          ' every record prints from a fresh form.
+          If FrmTecnic Is Nothing Then FrmTecnic = New frm_Tekniker
+          FrmTecnic.ID = rs.Fields("RefTBID").Value
+          FrmTecnic.cmdPrint.PerformClick()
+
+          FrmTecnic = Nothing
+        End If
+
+        rs.MoveNext()
+      End While
+    End If
+
+    rs.Close()
+    rs = Nothing
+    GLBLong = 0
+    GLBString = ""
+  End Sub
 End Module

@@ -63,4 +63,26 @@ Partial Module modTDBGrid
     'Exports the maingrid to Excel file
     '**************************************************
 
+
+    Public Sub TDBExportExcel(ByRef TDBGrid As C1TrueDBGrid)
+        Dim StandardDialog As SaveFileDialog = New SaveFileDialog
+        Try
+            With StandardDialog
+                .FileName = "result"
+                .Title = UpgradeSupport.LoadResString("frm_KjOrtBilder_Save")
+                .DefaultExt = ".csv"
+                .Filter = "Excel CSV|*.csv"
+                'Display dialog and save file
+                If .ShowDialog = DialogResult.OK Then
+                    UI.General.C1TrueDBGridService.ExportToExcel(TDBGrid, True, True, .FileName)
+                End If
+            End With
+        Catch ex As Exception
+            VisErr("modTDBGrid, TDBExportExcel")
+            Err.Clear()
+            'UPGRADE_NOTE: Object StandardDialog may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
+        Finally
+            StandardDialog = Nothing
+        End Try
+    End Sub
 End Module

@@ -12,7 +12,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
         System.Windows.Forms.Form GetTurnOverSurveyForm2();
         System.Windows.Forms.Form GetFrmSnomedToothHealthStatus();
-        bool GetUsingOfSIEXML();
         System.Windows.Forms.Form GetPaymentSurveyForm(bool isStartedFromElderix);
         void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
         void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
@@ -21,12 +20,10 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         System.Windows.Forms.Form GetPatientSurveyForm();
         System.Windows.Forms.Form GetVelgDiagnoseForm();
-        void IniCAT();
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
         double GetDentalCompensationSumTVR2008(double ingKarens, double karens);
         void CheckToothHelathInfoByPatientID(int PID, System.DateTime Dato1, System.DateTime Dato2, object FDato, ref int ParST, ref int ParDT, ref int ParMT, ref int ParFT, ref int ParAPROX, ref int ParAPROXD1D2, ref int ParDECFL, ref int ParDECT, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD0, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD1, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD2, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD3, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD4, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD5, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD6, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParIMPLANTATER, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParSS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParDS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParMS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParFS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD_APROX, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParF_APROX, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue((short)0)] ref short GrenseMT, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParFissur67T, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParErosjonPermT);
         void OpenPeriodontal(bool deleted);
-        string IniImagingSoftware();
         System.Windows.Forms.Form GetCfgGeneralForm();
         System.Windows.Forms.Form GetCfgAccLinkForm();
         System.Windows.Forms.Form GetCfgDigitalNorradorForm();
@@ -36,7 +33,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetOpenCfgJrWksForm();
         System.Windows.Forms.Form GetCfgTrRefForm();
         System.Windows.Forms.Form GetDentalRecordStatForm(bool isStartedFromElderix = false);
-        void DeleteRowFromRecord();
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         bool OKToOpenBalance(short loadType);
@@ -45,15 +41,11 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetNotepadForm();
         System.Windows.Forms.Form GetCustomerFreeTextRecord(bool v8Hybrid);
         System.Windows.Forms.Form GetListEpikrisForm();
-        void OpenDentool();
         System.Windows.Forms.Form GetRptTHDForm();
         System.Windows.Forms.Form GetTHDataForm();
         System.Windows.Forms.Form GetAvtrykkForm();
-        string GetDenToolPath();
-        string GetCTaktPath();
         System.Windows.Forms.Form GetPatientStatisticsForm(bool isStartedFromElderix);
         System.Windows.Forms.Form GetPatientLoyaltyForm(bool isStartedFromElderix);
-        void PrintIA052210();
         void PrintIA130008();
         void PrintIA050612();
         void PrintIA050620();
@@ -65,7 +57,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA050622_09();
         void PrintIA050622_10();
         System.Windows.Forms.Form GetFiDoctorCertificateForm();
-        bool StartDentiGroup(int handle);
         void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
         System.Windows.Forms.Form GetSESubscriptionForm();
