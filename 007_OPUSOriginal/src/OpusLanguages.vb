@@ -28,3 +28,11 @@ Friend Enum RallavikLangType As Short
     FI = 3
     [IS] = 6
 End Enum
+
+' JOURNAL1.7 (CheckDeleteInvoice, GetJawText, GetToothNoJaw) compares OpusLang with these: the same language indexes under
+' short names (written from those callers).
+Friend Enum Lang As Short
+    NOR = 1
+    SWE = 2
+    FIN = 3
+End Enum
