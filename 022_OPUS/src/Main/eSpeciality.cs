@@ -26,7 +26,10 @@ namespace OPUS.Main
 		ePedaodonti = 256,
 		eFysioterapeut = 512,
 		eProthodonti = 1024,
-		eImplantat = 2048
+		eImplantat = 2048,
+		// 032's CustomerUI (the specialist customer card's speciality boxes) names prosthodontics and radiology so.
+		OralProsthetics = eProthodonti,
+		OralRadiology = Radiology
 
 	};
 }

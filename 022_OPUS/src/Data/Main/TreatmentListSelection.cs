@@ -13,6 +13,9 @@ namespace OPUS.Data.Main
         Active_for_employee = Employee,
         Active_for_business = Business,
         Active = 5,
-        Active_for_office = 6
+        Active_for_office = 6,
+        // 032's CustomerUI (a county's treatment-list combos) asks for the lists assigned to the customer; the fetcher
+        // has no branch for it (no SQL or seed gives it): new number, so it gets the unowned lists only.
+        AssignedToActor = 7
     }
 }
