@@ -34,6 +34,8 @@ namespace OPUS.Global
         // 008's ctrlCommunicationEditor opens the customer search for another recipient with this type; the first
         // commit gives it no value: new.
         AccessFromMainWindow = 2,
+        // 032's CustomerUI opens the social-insurance-office search with this type; the first commit gives it no value: new.
+        Web = 3,
         // The name that 007's UpgradeSupport/MainOpus, 006 and 032's frmSearch use for the standard search.
         Normal = Standard
     }
