@@ -2,16 +2,16 @@
 // the first commit. It is a main-actor screen (MainActorUI: the search, the SSN check, OKToSave) whose form is a
 // frmCustomerBase (CustomerUI reads frmCustomerBase.txtFirmBaseNo); everything else its callers override stands in
 // MainActorBaseUI.
-namespace OPUS.UI.Main
+namespace OPUS.UI.General
 {
-    public class CustomerUIBase : MainActorUI
+    public class CustomerUIBase : OPUS.UI.Main.MainActorUI
     {
         /// <summary>
         /// The card's form as the customer form base.
         /// </summary>
-        internal frmCustomerBase frmCustomerBase
+        internal OPUS.UI.Main.frmCustomerBase frmCustomerBase
         {
-            get { return (frmCustomerBase)frm; }
+            get { return (OPUS.UI.Main.frmCustomerBase)frm; }
         }
     }
 }
