@@ -409,19 +409,6 @@ namespace OPUS.Main
             this.OpenArchiveList(false, false);
         }
 
-        // waits for: The name 'OpenCustomerFormByID' does not exist in the current context
-        private void OpusGlobal_OpenCustomerFormByID(object sender, OpusActorEventArgs e)
-        {
-            try
-            {      
-                OpenCustomerFormByID(e.ActorID, e.TypeOfActor, e.ActivationMode, e.SetCustomerNo, e.BusinessID, e.EmployeeID);        
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'CreateBooking' and no accessible extension method 'CreateBooking' accepting a first argument of type 'frmOPUS' could be found
         private object OpusGlobal_CreateBooking(object sender, OpusCreateBookingEventArgs e)
         {

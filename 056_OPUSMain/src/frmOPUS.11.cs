@@ -504,5 +504,17 @@ namespace OPUS.Main
         {
             return this.OpenSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch, e.SearchField, e.SearchTerm, e.SearchType);
         }    
+
+        private void OpusGlobal_OpenCustomerFormByID(object sender, OpusActorEventArgs e)
+        {
+            try
+            {      
+                OpenCustomerFormByID(e.ActorID, e.TypeOfActor, e.ActivationMode, e.SetCustomerNo, e.BusinessID, e.EmployeeID);        
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
     }
 }

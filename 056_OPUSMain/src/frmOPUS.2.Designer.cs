@@ -497,6 +497,7 @@ namespace OPUS.Main
             this.mnuRegCard.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.P | System.Windows.Forms.Keys.Control)));
             this.mnuRegCard.Size = new System.Drawing.Size(216, 22);
             this.mnuRegCard.Text = "Reg. Card";
+            this.mnuRegCard.Click += new System.EventHandler(this.mnuRegCard_Click);
             // mnuHealthDeclaration1
             this.mnuHealthDeclaration1.Name = "mnuHealthDeclaration1";
             this.mnuHealthDeclaration1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.H | System.Windows.Forms.Keys.Control)));
@@ -552,6 +553,7 @@ namespace OPUS.Main
             this.mnuNewCard.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.N | System.Windows.Forms.Keys.Control)));
             this.mnuNewCard.Size = new System.Drawing.Size(202, 22);
             this.mnuNewCard.Text = "New Card";
+            this.mnuNewCard.Click += new System.EventHandler(this.mnuNewCard_Click);
             // mnuSelectPatient
             this.mnuSelectPatient.Name = "mnuSelectPatient";
             this.mnuSelectPatient.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.A | System.Windows.Forms.Keys.Control)));

@@ -1106,6 +1106,7 @@ namespace OPUS.Main
             this.mnuRegisterCardFK.Size = new Size(239, 22);
             this.mnuRegisterCardFK.Text = "Register Card 'Förs. kassan'";
             this.mnuRegisterCardFK.Visible = false;
+            this.mnuRegisterCardFK.Click += new System.EventHandler(mnuRegisterCardFK_Click);
             //
             // mnuRegisterCardFK65
             //
@@ -1113,6 +1114,7 @@ namespace OPUS.Main
             this.mnuRegisterCardFK65.Size = new Size(239, 22);
             this.mnuRegisterCardFK65.Text = "Register Card 'Förs. kassan 65+'";
             this.mnuRegisterCardFK65.Visible = false;
+            this.mnuRegisterCardFK65.Click += new System.EventHandler(mnuRegisterCardFK65_Click);
             //
             // mnuActivityAuditing
             //

@@ -380,41 +380,6 @@ namespace OPUS.Main
             EprescriptionClose();
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenCustomerFormByID' and no accessible extension method 'OpenCustomerFormByID' accepting a first argument of type 'frmOPUS' could be found
-        /// <summary>
-        /// Loads the customer list for number -32000 and opens the record card of the matching row.
-        /// The active customer is changed only when the ActorID differs, so re-selecting the
-        /// current customer skips the change.
-        /// </summary>
-        private void mnuRegisterCardFK_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpusGlobal objGlobal = OpusGlobal.Instance();
-                DataSet dtCustAll = objGlobal.MainWebService.GetCustomerByCustomerNo(-32000);
-
-                foreach (DataRow row in dtCustAll.Tables["Customer"].Rows)
-                {
-                    //if statement is needed if no records are found in webservice, relative to card choice. 
-                    if ((int)row["CustomerNo"] == -32000)
-                    {
-                        int iOldActorID = objGlobal.ActiveCustomer.ActorID;
-                        int iNewActorID = (int)row["ActorID"];
-
-                        if (iNewActorID != iOldActorID)
-                            objGlobal.ChangeActiveCustomer(sender, ActorType.Customer65Plus, iNewActorID, false, false, false, false);
-
-                        this.OpenCustomerFormByID(objGlobal.ActiveCustomer.ActorID, objGlobal.ActiveCustomer.ActorType, true, true, -1, -1);
-                    }
-                    
-                }
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: The type or namespace name 'Journal' does not exist in the namespace 'OPUS.Original'
         /// <summary>
         /// Opens the dental record of the customer with the given customer number.
@@ -475,19 +440,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenPatient' does not exist in the current context
-        private void mnuRegCard_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenPatient();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: 'eSchedulerView' does not contain a definition for 'TreatmentSheet'
         private void mnuAppointmentBook1_Click(object sender, System.EventArgs e)
         {
@@ -520,20 +472,6 @@ namespace OPUS.Main
             try
             {
                 OpenCash();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
-        // waits for: The name 'OpenCustomerFormByID' does not exist in the current context
-        private void mnuNewCard_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                // ActorID 0 opens an empty card for a new patient.
-                OpenCustomerFormByID(0, ActorType.Patient, true, true, -1, -1);
             }
             catch (Exception exc)
             {

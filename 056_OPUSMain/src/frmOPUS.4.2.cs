@@ -629,6 +629,65 @@ namespace OPUS.Main
             OpenToolsCtakt();
         }
 
+
+        /// <summary>
+        /// Loads the customer list for number -32000 and opens the record card of the matching row.
+        /// The active customer is changed only when the ActorID differs, so re-selecting the
+        /// current customer skips the change.
+        /// </summary>
+        private void mnuRegisterCardFK_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpusGlobal objGlobal = OpusGlobal.Instance();
+                DataSet dtCustAll = objGlobal.MainWebService.GetCustomerByCustomerNo(-32000);
+
+                foreach (DataRow row in dtCustAll.Tables["Customer"].Rows)
+                {
+                    //if statement is needed if no records are found in webservice, relative to card choice. 
+                    if ((int)row["CustomerNo"] == -32000)
+                    {
+                        int iOldActorID = objGlobal.ActiveCustomer.ActorID;
+                        int iNewActorID = (int)row["ActorID"];
+
+                        if (iNewActorID != iOldActorID)
+                            objGlobal.ChangeActiveCustomer(sender, ActorType.Customer65Plus, iNewActorID, false, false, false, false);
+
+                        this.OpenCustomerFormByID(objGlobal.ActiveCustomer.ActorID, objGlobal.ActiveCustomer.ActorType, true, true, -1, -1);
+                    }
+                    
+                }
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuRegCard_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenPatient();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuNewCard_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                // ActorID 0 opens an empty card for a new patient.
+                OpenCustomerFormByID(0, ActorType.Patient, true, true, -1, -1);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 
 }

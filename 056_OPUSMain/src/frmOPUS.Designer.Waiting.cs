@@ -17,8 +17,6 @@ namespace OPUS.Main
             this.mnuSelectEmployee.Click += new System.EventHandler(this.mnuSelectEmployee_Click);
             // line 497
             this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
-            // line 503
-            this.mnuRegCard.Click += new System.EventHandler(this.mnuRegCard_Click);
             // line 509
             this.mnuHealthDeclaration1.Click += new System.EventHandler(this.mnuHealthDeclaration1_Click);
             // line 515
@@ -27,8 +25,6 @@ namespace OPUS.Main
             this.mnuAppointmentBook1.Click += new System.EventHandler(this.mnuAppointmentBook1_Click);
             // line 557
             this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 563
-            this.mnuNewCard.Click += new System.EventHandler(this.mnuNewCard_Click);
             // line 575
             this.mnuToday.Click += new System.EventHandler(this.mnuToday_Click);
             // line 611
@@ -376,10 +372,6 @@ namespace OPUS.Main
             this.galbemexSamhandlingLinkToolStripMenuItem.Click += new System.EventHandler(this.galbemexSamhandlingLinkToolStripMenuItem_Click);
             // line 1229
             this.mnuSchools.Click += new System.EventHandler(mnuSchools_Click);
-            // line 1237
-            this.mnuRegisterCardFK.Click += new System.EventHandler(mnuRegisterCardFK_Click);
-            // line 1245
-            this.mnuRegisterCardFK65.Click += new System.EventHandler(mnuRegisterCardFK65_Click);
             // line 1253
             this.mnuActivityAuditing.Click += new System.EventHandler(mnuActivityAuditing_Click);
             // line 1260

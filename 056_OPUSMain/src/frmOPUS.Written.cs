@@ -53,6 +53,7 @@ namespace OPUS.Main
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
+            _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
 
             SetPermissions();
             Translate();
@@ -292,15 +293,15 @@ namespace OPUS.Main
         /// <summary>
         /// Written from its callers (the menus, OpusGlobal_OpenSearch for OpusGlobal.OpenCustomerSearchWindow): shows 032's
         /// search window for the actor type and returns what was chosen. Without arguments it is the patient search that
-        /// activates its choice, as OpusGlobal asks for it. The search's New/Edit buttons get no card opener here (the main
-        /// window's OpenCustomerFormByID stands nowhere yet).
+        /// activates its choice, as OpusGlobal asks for it. The search's New/Edit buttons open the card through
+        /// OpenCustomerFormByID (frmOPUS.Cards.cs); Edit all (a card over several actors) gets no opener.
         /// </summary>
         private CustomerSearchResult OpenSearch(OPUS.Data.Main.ActorType typeOfActor = OPUS.Data.Main.ActorType.Patient, bool activateMode = true,
                                                 bool changeSearch = true, string searchField = "", string searchTerm = "",
                                                 SearchType searchType = SearchType.Standard)
         {
             this.Refresh();
-            return new OPUS.UI.Main.SearchUI(typeOfActor, activateMode, changeSearch, searchField, searchTerm, null, null).SearchCustomer();
+            return new OPUS.UI.Main.SearchUI(typeOfActor, activateMode, changeSearch, searchField, searchTerm, null, OpenCustomerFormByID).SearchCustomer();
         }
     }
 }

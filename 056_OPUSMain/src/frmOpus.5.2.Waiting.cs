@@ -540,34 +540,6 @@ namespace OPUS.Main
             UserMessage.ShowInformation(string.Format("{0}\n{1}\n{2}", Properties.Resources.frmOpus_msgOpenCostEstimate, Properties.Resources.frmOpus_msgOpenCostEstimate2, Properties.Resources.frmOpus_msgOpenCostEstimate3));
         }
 
-        // waits for: The name 'OpenCustomerFormByID' does not exist in the current context
-        /// <summary>
-        /// Searches for the customer record with CustomerNo -32001 and makes it the active
-        /// customer, if it is not already, before opening its card. Each matching row repeats this
-        /// step; no match does nothing.
-        /// </summary>
-        private void mnuRegisterCardFK65_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpusGlobal objGlobal = OpusGlobal.Instance();
-                var dsCust = objGlobal.MainWebService.GetCustomerByCustomerNo(-32001);
-
-                foreach (DataRow resultRow in dsCust.Tables["Customer"].Rows) {
-                    if ((int)resultRow["CustomerNo"] == -32001) {
-                        int activeCustActorID = objGlobal.ActiveCustomer.ActorID;
-                        int resultActorID = (int)resultRow["ActorID"];
-                        if (resultActorID != activeCustActorID) {
-                            objGlobal.ChangeActiveCustomer(sender, ActorType.FK65ActorID, resultActorID, false, false, false, false);
-                        }
-
-                        OpenCustomerFormByID(objGlobal.ActiveCustomer.ActorID, objGlobal.ActiveCustomer.ActorType, true, true, -1, -1);
-                    }
-                }
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenPrintInvoicesList' does not exist in the current context
         private void mnuInvoices_Click(System.Object sender, System.EventArgs e)
         {
