@@ -37,6 +37,10 @@ namespace OPUS.Main
         /// <summary>
         /// 64 - Parodontologia.
         /// </summary>
-        Parodontologia = 64
+        Parodontologia = 64,
+        // 032's frmEmployee (the speciality boxes of the employee card) names three of them so.
+        ClinicalDentalTreatment = ClinicalDental,
+        PediatricDentistry = Pediatric,
+        Parodontology = Parodontologia
     }
 }
