@@ -2,10 +2,10 @@ using System;
 using System.Windows.Forms;
 using OPUS.UI.General;
 using BusinessLogic = Rallavik.BusinessLogic;
-using Opus.AuthenticationValidation;
+
 using System.Linq;
 using System.Drawing;
-using Opus.License;
+
 using Rallavik.EPrescription.Finnish;
 using RestSharp;
 using Newtonsoft.Json;
@@ -815,7 +815,6 @@ namespace OPUS.UI.Main
             this.cmdAddGroup.Text = "+";
             this.cmdAddGroup.UseVisualStyleBackColor = true;
             this.cmdAddGroup.Visible = false;
-            this.cmdAddGroup.Click += new System.EventHandler(this.cmdAddGroup_Click);
             // 
             // cmdRemoveGroup
             // 
@@ -1435,7 +1434,6 @@ namespace OPUS.UI.Main
             this.chkFiIndependentPractitioner.UseVisualStyleBackColor = true;
             this.chkFiIndependentPractitioner.Visible = false;
             this.chkFiIndependentPractitioner.CheckedChanged += new System.EventHandler(this.chkFiIndependentPractitioner_CheckedChanged);
-            this.chkFiIndependentPractitioner.Click += new System.EventHandler(this.chkFiIndependentPractitioner_Click);
             // 
             // txtNationalRegistryId
             // 

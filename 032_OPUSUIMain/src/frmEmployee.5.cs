@@ -5,13 +5,13 @@ using OPUS.BusinessLogic;
 using OPUS.Global;
 using Infragistics.Win.UltraWinGrid;
 using OPUS.UI.General;
-using OPUS.PersonService;
+
 using OPUS.BusinessLogic.Entities;
-using OPUS.UI.Main.HPR;
+
 using DevExpress.XtraEditors.DXErrorProvider;
 using OPUS.BusinessLogic.Controllers;
 using Newtonsoft.Json;
-using OPUS.DataAccess.Entities;
+
 
 namespace OPUS.UI.Main
 {

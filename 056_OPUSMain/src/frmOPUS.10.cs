@@ -168,6 +168,49 @@ namespace OPUS.Main
             mnuPatient.Enabled = true;
 
         }
+
+        private void OpusGlobal_ActiveEmployeeNotLinkedToBusiness(object sender, OpusEmployeeBusinessTeamEventArgs e)
+        {
+            try
+            {
+                int employeeId = e.EmployeeID;
+                if (employeeId > 0)
+                {
+                    UserMessage.ShowInformation(this, Properties.Resources.OPUS_msgConnectEmployeeBusiness_Text);
+
+                    frmEmployee dialog = new frmEmployee(employeeId);
+                    dialog.SetBusinessOnly = true;
+                    DialogResult result = dialog.ShowDialog(this);
+                    List<int> businessIDs = dialog.GetBusinessIDs();
+                    if (result == DialogResult.OK)
+                    {
+                        // BusinessID is set only when exactly one business was chosen; with
+                        // several, OK still lets the change go on with the event's existing
+                        // BusinessID.
+                        if (businessIDs.Count == 1)
+                        {
+                            e.BusinessID = businessIDs[0];
+                        }
+
+                        e.Cancel = false;
+                    }
+                    else
+                    {
+                        e.BusinessID = 0;
+                        e.Cancel = true;
+                    }
+                }
+                else
+                {
+                    // An employee id of 0 or less always cancels without a dialog.
+                    e.Cancel = true;
+                }
+            }
+            catch (Exception exception)
+            {
+                HandleError(exception);
+            }
+        }
     }
 
 }
