@@ -98,6 +98,9 @@ namespace OPUS.UI.Main
                 _updatingData = false;
 
                 RebindDataSets();
+                _updatingData = true;
+                ShowLists();
+                _updatingData = false;
                 ShowNavigationButtons(false);
                 SetModified(false);
 
@@ -212,7 +215,7 @@ namespace OPUS.UI.Main
 
         /// <summary>
         /// Shows the unbound parts of the current row: active, specialities, service producer, country, the
-        /// businesses, teams and groups, and the list settings.
+        /// businesses, teams and groups.
         /// </summary>
         private void Position_Changed(object sender, EventArgs e)
         {
@@ -245,8 +248,6 @@ namespace OPUS.UI.Main
                 FillLinks(lstBusiness, "EmployeeBusiness", "CompanyName");
                 FillLinks(lstTeam, "EmployeeTeam", "TeamName");
                 FillLinks(lstGroup, "lnkActorGroup", "GroupName");
-
-                ShowLists();
             }
             finally
             {
@@ -344,9 +345,13 @@ namespace OPUS.UI.Main
             countries.Rows.Add(0, "");
             foreach (string code in Countries)
                 countries.Rows.Add((code[0] << 8) | code[1], code);
+            // Setting the source selects its first item: no change of the card.
+            bool updating = _updatingData;
+            _updatingData = true;
             cboCountry.DataSource = countries;
             cboCountry.DisplayMember = "Name";
             cboCountry.ValueMember = "ID";
+            _updatingData = updating;
         }
 
         private void FillLinks(ListBox list, string table, string nameColumn)
