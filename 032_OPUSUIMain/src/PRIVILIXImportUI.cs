@@ -3,6 +3,7 @@ using System.Data;
 using System.ServiceModel;
 using OPUS.Global;
 using OPUS.BusinessLogic.PRIVILIXFolkereg;
+using PRIVILIXFolkereg = OPUS.BusinessLogic.PRIVILIXFolkereg;
 using OPUS.General;
 using OPUS.UI.General;
 using OPUS.BusinessLogic;
