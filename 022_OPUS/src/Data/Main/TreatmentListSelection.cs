@@ -16,6 +16,9 @@ namespace OPUS.Data.Main
         Active_for_office = 6,
         // 032's CustomerUI (a county's treatment-list combos) asks for the lists assigned to the customer; the fetcher
         // has no branch for it (no SQL or seed gives it): new number, so it gets the unowned lists only.
-        AssignedToActor = 7
+        AssignedToActor = 7,
+        // 032's frmAddToTreatmentLists ("my" lists) passes the active employee and its business, as the Employee
+        // selection reads them: the same selection under another name.
+        My = Employee
     }
 }
