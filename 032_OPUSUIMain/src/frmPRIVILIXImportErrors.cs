@@ -37,7 +37,7 @@ namespace OPUS.UI.Main
             dgv1.DefaultCellStyle.WrapMode = DataGridViewTriState.True;
             dgv1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells;
 
-            DataSet ds = new DataAccess.AnnouncementFetcher().GetPRIVILIXErrors();
+            DataSet ds = new DataAccess.Main.AnnouncementFetcher().GetPRIVILIXErrors();
 
             dgv1.DataSource = ds.Tables[0];
 
