@@ -98,7 +98,7 @@ namespace OPUS.UI.Main
                 string newAccessionNumber = txtPrefix.Text.Trim() + startNumber.ToString();
                 string secondAccessionNumber = txtPrefix.Text.Trim() + (startNumber + 1).ToString();
 
-                DataAccess.RadiographicRequestFetcher fetcher = new DataAccess.RadiographicRequestFetcher();
+                DataAccess.Main.RadiographicRequestFetcher fetcher = new DataAccess.Main.RadiographicRequestFetcher();
                 fetcher.LoginInfo = _opusGlobal.LoginInfo;
                 // Check if accession number is not used
                 if (!fetcher.IsAccessionNumberAvailable(newAccessionNumber) ||
