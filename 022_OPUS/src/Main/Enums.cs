@@ -461,7 +461,10 @@ namespace OPUS.Main
         // 032's frmPriceGroup asks Full: full control.
         Full = FullControl,
         // 032's frmEmailSettings asks AddEdit of its save button and boxes: adding and editing, the WRITE right.
-        AddEdit = WRITE
+        AddEdit = WRITE,
+        // 006's frmCountyInvoicing asks SaveDataRow of the county journal before it invoices its rows: saving
+        // (creating and changing) data rows, the WRITE right.
+        SaveDataRow = WRITE
     }
 
     [Serializable]
