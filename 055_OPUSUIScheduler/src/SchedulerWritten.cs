@@ -33,7 +33,16 @@ namespace OPUS.UI.Scheduler
         Treatment = 4,
         Patient = 5,
         Recall = 6,
-        Internet = 7
+        Internet = 7,
+        // The names 006's free-time search (frmSearchFreeWorkPeriods.RemovePreBlocks/JoinPreBlockAndFreeTimes) reads, joined
+        // by what each does there and in UIScheduler.10's preblock check: the age-group preblock is Patient, the one that
+        // lets only recall bookings through is Recall, the booking-category preblock is Treatment (its category list).
+        PatientHealthGroup = Patient,
+        Situation = Recall,
+        BookingCategory = Treatment,
+        // Handled there like BookingCategory (Skill always takes the time): kinds of their own; the values are new.
+        Skill = 8,
+        HealthGroups = 9
     }
 }
 
@@ -49,7 +58,12 @@ namespace OPUS.Data.Scheduler
         ChildSlotAge = 1,
         ChildAge = 2,
         YoungAdult = 4,
-        OldAge = 8
+        OldAge = 8,
+        // 006's free-time search names the same age bands (up to 2, 3-19, 20-64, 65 and up) Baby, Child, Adult, Senior.
+        Baby = ChildSlotAge,
+        Child = ChildAge,
+        Adult = YoungAdult,
+        Senior = OldAge
     }
 }
 
