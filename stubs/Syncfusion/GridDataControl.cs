@@ -1,5 +1,7 @@
 // Stand-in for Syncfusion.Windows.Controls.Grid.GridDataControl and its column/summary elements (Syncfusion.Grid.Wpf,
-// not served). Only what 006's XAML sets and its code calls (column IsHidden/Width, Data.ISummaryColumn); the grid hands on to WPF's DataGrid: each VisibleColumn becomes a bound text column.
+// not served). Only what 006's XAML sets and its code calls (column IsHidden/Width/HeaderText, VisibleColumns by mapping name,
+// Data.ISummaryColumn, the cell mouse-up's mouse event); the grid hands on to WPF's DataGrid: each VisibleColumn becomes a bound
+// text column, and each row it loads asks the model's QueryCellInfo for its cells (GridDataControlModel.cs).
 using System.Collections.ObjectModel;
 using System.Collections.Specialized;
 using System.Windows;
@@ -15,15 +17,16 @@ namespace Syncfusion.Windows.Controls.Grid
     {
         public GridDataControl()
         {
-            VisibleColumns = new ObservableCollection<GridDataVisibleColumn>();
+            VisibleColumns = new GridDataVisibleColumns();
             GroupedColumns = new ObservableCollection<GridDataGroupColumn>();
             TableSummaryRows = new ObservableCollection<GridDataSummaryRow>();
             VisibleColumns.CollectionChanged += OnVisibleColumnsChanged;
             AutoGenerateColumns = true;
             IsReadOnly = true;
+            LoadingRow += (sender, e) => model.OnLoadingRow(e.Row);
         }
 
-        public ObservableCollection<GridDataVisibleColumn> VisibleColumns { get; set; }
+        public GridDataVisibleColumns VisibleColumns { get; set; }
         public ObservableCollection<GridDataGroupColumn> GroupedColumns { get; set; }
         public ObservableCollection<GridDataSummaryRow> TableSummaryRows { get; set; }
 
@@ -41,9 +44,12 @@ namespace Syncfusion.Windows.Controls.Grid
 
         public bool ShowGroupDropArea { get; set; }
 
+        private GridDataControlModel model;
+
+        /// <summary>One model per grid: its QueryCellInfo handlers and row styles stay with the grid.</summary>
         public GridDataControlModel Model
         {
-            get { return new GridDataControlModel(this); }
+            get { return model ?? (model = new GridDataControlModel(this)); }
         }
 
         public event GridCellClickEventHandler CellClick;
@@ -58,7 +64,13 @@ namespace Syncfusion.Windows.Controls.Grid
         protected override void OnMouseLeftButtonUp(System.Windows.Input.MouseButtonEventArgs e)
         {
             base.OnMouseLeftButtonUp(e);
-            if (CellMouseUp != null) CellMouseUp(this, new GridCellMouseControllerEventArgs(Items.IndexOf(SelectedItem), CurrentColumn == null ? -1 : CurrentColumn.DisplayIndex));
+            if (CellMouseUp != null) CellMouseUp(this, new GridCellMouseControllerEventArgs(Items.IndexOf(SelectedItem), CurrentColumn == null ? -1 : CurrentColumn.DisplayIndex, e));
+        }
+
+        protected override void OnMouseRightButtonUp(System.Windows.Input.MouseButtonEventArgs e)
+        {
+            base.OnMouseRightButtonUp(e);
+            if (CellMouseUp != null) CellMouseUp(this, new GridCellMouseControllerEventArgs(Items.IndexOf(SelectedItem), CurrentColumn == null ? -1 : CurrentColumn.DisplayIndex, e));
         }
 
         private void OnVisibleColumnsChanged(object sender, NotifyCollectionChangedEventArgs e)
@@ -74,13 +86,34 @@ namespace Syncfusion.Windows.Controls.Grid
         }
     }
 
+    /// <summary>The grid's columns; a column is also found by its mapping name (null when none has it).</summary>
+    public class GridDataVisibleColumns : ObservableCollection<GridDataVisibleColumn>
+    {
+        public GridDataVisibleColumn this[string mappingName]
+        {
+            get
+            {
+                foreach (GridDataVisibleColumn column in this)
+                    if (column.MappingName == mappingName)
+                        return column;
+                return null;
+            }
+        }
+    }
+
     public class GridDataVisibleColumn : DependencyObject
     {
         private bool isHidden;
+        private string headerText;
         private GridDataControlLength width = new GridDataControlLength(1.0, GridControlLengthUnitType.Auto);
 
         public string MappingName { get; set; }
-        public string HeaderText { get; set; }
+
+        public string HeaderText
+        {
+            get { return headerText; }
+            set { headerText = value; Apply(); }
+        }
         public GridDataColumnStyle ColumnStyle { get; set; }
         public GridDataColumnStyle HeaderStyle { get; set; }
 
@@ -104,6 +137,7 @@ namespace Syncfusion.Windows.Controls.Grid
         {
             if (GridColumn == null)
                 return;
+            GridColumn.Header = headerText ?? MappingName;
             GridColumn.Visibility = isHidden ? Visibility.Collapsed : Visibility.Visible;
             GridColumn.Width = width.ToDataGridLength();
         }
@@ -157,6 +191,14 @@ namespace Syncfusion.Windows.Controls.Grid
     public class GridDataStyleInfo : DependencyObject
     {
         public string CellType { get; set; }
+
+        /// <summary>The cell's place: its row's record (null for the header row).</summary>
+        public GridDataCellIdentity CellIdentity { get; set; }
+    }
+
+    public class GridDataCellIdentity
+    {
+        public object Record { get; set; }
     }
 
     public enum GridDataSummaryType
@@ -205,14 +247,28 @@ namespace Syncfusion.Windows.Controls.Grid
 
     public class GridCellMouseControllerEventArgs : RoutedEventArgs
     {
-        public GridCellMouseControllerEventArgs(int rowIndex, int columnIndex)
+        public GridCellMouseControllerEventArgs(int rowIndex, int columnIndex, System.Windows.Input.MouseButtonEventArgs mouseEventArgs)
         {
             RowIndex = rowIndex;
             ColumnIndex = columnIndex;
+            MouseControllerEventArgs = new MouseControllerEventArgs(mouseEventArgs);
         }
 
         public int RowIndex { get; private set; }
         public int ColumnIndex { get; private set; }
+
+        /// <summary>The mouse event of the cell (its button in SourceEventArgs).</summary>
+        public MouseControllerEventArgs MouseControllerEventArgs { get; private set; }
+    }
+
+    public class MouseControllerEventArgs
+    {
+        public MouseControllerEventArgs(System.Windows.Input.MouseEventArgs sourceEventArgs)
+        {
+            SourceEventArgs = sourceEventArgs;
+        }
+
+        public System.Windows.Input.MouseEventArgs SourceEventArgs { get; private set; }
     }
 
     public delegate void GridCellMouseControllerEventHandler(object sender, GridCellMouseControllerEventArgs e);

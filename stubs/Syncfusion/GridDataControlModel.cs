@@ -1,6 +1,10 @@
-// Stand-in for GridDataControl.Model (Syncfusion.Grid.Wpf, not served): its Table and View, as 006 calls them.
+// Stand-in for GridDataControl.Model (Syncfusion.Grid.Wpf, not served): its Table and View, QueryCellInfo, the cell styles
+// by [row, column] and RowStyles, as 006 calls them. Rows count as in the grid: row 0 is the header, record i is row i + 1.
+using System.Collections.Generic;
 using System.ComponentModel;
+using System.Windows.Controls;
 using System.Windows.Data;
+using System.Windows.Media;
 
 namespace Syncfusion.Windows.Controls.Grid
 {
@@ -22,7 +26,102 @@ namespace Syncfusion.Windows.Controls.Grid
         {
             get { return new GridDataView(_grid); }
         }
+
+        private readonly GridRowStyles rowStyles = new GridRowStyles();
+
+        /// <summary>Row backgrounds set by row index; the grid paints a row with its style when the row loads.</summary>
+        public GridRowStyles RowStyles
+        {
+            get { return rowStyles; }
+        }
+
+        /// <summary>Asked for each cell of a row when the grid loads the row (header row 0 is not loaded as a row).</summary>
+        public event GridQueryCellInfoEventHandler QueryCellInfo;
+
+        /// <summary>The style of a cell: its row's record (none for the header row 0 or past the last record).</summary>
+        public GridDataStyleInfo this[int rowIndex, int columnIndex]
+        {
+            get
+            {
+                object record = rowIndex > 0 && rowIndex <= _grid.Items.Count ? _grid.Items[rowIndex - 1] : null;
+                return new GridDataStyleInfo
+                {
+                    CellType = rowIndex == 0 ? "HeaderCell" : "TextBox",
+                    CellIdentity = new GridDataCellIdentity { Record = record }
+                };
+            }
+        }
+
+        internal void OnLoadingRow(DataGridRow row)
+        {
+            int rowIndex = row.GetIndex() + 1;
+            if (QueryCellInfo != null)
+            {
+                for (int columnIndex = 0; columnIndex < _grid.Columns.Count; columnIndex++)
+                {
+                    var cell = new GridCellInfo(rowIndex, columnIndex);
+                    QueryCellInfo(this, new GridQueryCellInfoEventArgs(cell, this[rowIndex, columnIndex]));
+                }
+            }
+            GridRowStyle style;
+            if (rowStyles.TryGet(rowIndex, out style) && style.Background != null)
+                row.Background = style.Background;
+            else
+                row.ClearValue(Control.BackgroundProperty);
+        }
     }
+
+    public class GridRowStyles
+    {
+        private readonly Dictionary<int, GridRowStyle> styles = new Dictionary<int, GridRowStyle>();
+
+        public GridRowStyle this[int rowIndex]
+        {
+            get
+            {
+                GridRowStyle style;
+                if (!styles.TryGetValue(rowIndex, out style))
+                    styles[rowIndex] = style = new GridRowStyle();
+                return style;
+            }
+        }
+
+        internal bool TryGet(int rowIndex, out GridRowStyle style)
+        {
+            return styles.TryGetValue(rowIndex, out style);
+        }
+    }
+
+    public class GridRowStyle
+    {
+        public Brush Background { get; set; }
+    }
+
+    public class GridCellInfo
+    {
+        public GridCellInfo(int rowIndex, int columnIndex)
+        {
+            RowIndex = rowIndex;
+            ColumnIndex = columnIndex;
+        }
+
+        public int RowIndex { get; private set; }
+        public int ColumnIndex { get; private set; }
+    }
+
+    public class GridQueryCellInfoEventArgs : System.EventArgs
+    {
+        public GridQueryCellInfoEventArgs(GridCellInfo cell, GridDataStyleInfo style)
+        {
+            Cell = cell;
+            Style = style;
+        }
+
+        public GridCellInfo Cell { get; private set; }
+        public GridDataStyleInfo Style { get; private set; }
+    }
+
+    public delegate void GridQueryCellInfoEventHandler(object sender, GridQueryCellInfoEventArgs e);
 
     public class GridDataTable
     {

@@ -23,7 +23,7 @@ namespace Rallavik.UI.Wpf.Windows
     /// <summary>
     /// Interaction logic for frmSearchFreeWorkPeriods.xaml
     /// </summary>
-    public partial class frmSearchFreeWorkPeriods : frmBase
+    public partial class frmSearchFreeWorkPeriods : Base.frmBase
     {
         #region Fields
         bool _loading;
