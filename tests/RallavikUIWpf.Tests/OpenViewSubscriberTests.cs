@@ -58,8 +58,11 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenSelectHomeAndSectionEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmSelectHomeAndSection" } },
                 { typeof(OpenSmsStatusEventArgs), new[] { "Rallavik.UI.Wpf.View.SmsStatusView" } },
                 { typeof(OpenPediatricResponsibilityEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPediatricResponsibility" } },
-                // a window with its view model
+                // windows with their view models
                 { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
+                { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },
+                { typeof(OpenDistrictEventArgs), new[] { "Rallavik.UI.Wpf.View.DistrictView", "Rallavik.UI.Wpf.ViewModel.DistrictViewModel" } },
+                { typeof(OpenBusinessResourceEventArgs), new[] { "Rallavik.UI.Wpf.View.BusinessResourceView", "Rallavik.UI.Wpf.ViewModel.BusinessResourceViewModel" } },
                 // pages, hosted in frmMdiChild
                 { typeof(OpenMessageCentralEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmMessageCentral" } },
                 { typeof(OpenIcelandSjukraEventArgs), new[] { "Rallavik.UI.Wpf.View.IcelandSjukraView" } },

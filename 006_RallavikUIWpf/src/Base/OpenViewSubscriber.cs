@@ -23,10 +23,13 @@ namespace Rallavik.UI.Wpf.Base
         private static readonly Dictionary<Type, string[]> Views = new Dictionary<Type, string[]>
         {
             { typeof(OpenActivityAuditEventArgs), new[] { "Windows.frmActivityAudit" } },
+            { typeof(OpenBusinessResourceEventArgs), new[] { "View.BusinessResourceView", "ViewModel.BusinessResourceViewModel" } },
             { typeof(OpenCountyInvoicingEventArgs), new[] { "Windows.frmCountyInvoicing" } },
             { typeof(OpenCustomerEventArgs), new[] { "Windows.ActorAdministration.frmCustomer" } },
             { typeof(OpenDeviationStatisticsEventArgs), new[] { "View.DeviationStatisticsView", "ViewModel.DeviationStatisticsViewModel" } },
+            { typeof(OpenDeviationsHistoryEventArgs), new[] { "View.DeviationsHistory", "ViewModel.DeviationsHistoryViewModel" } },
             { typeof(OpenDialogueEventArgs), new[] { "Windows.frmDialogue" } },
+            { typeof(OpenDistrictEventArgs), new[] { "View.DistrictView", "ViewModel.DistrictViewModel" } },
             { typeof(OpenEconomicScedularStatisticsEventArgs), new[] { "Windows.frmEconomicScedularStatistic" } },
             { typeof(OpenFileManagementFKEventArgs), new[] { "Windows.FKFileManagement" } },
             { typeof(OpenIcelandSjukraEventArgs), new[] { "View.IcelandSjukraView" } },
@@ -81,7 +84,8 @@ namespace Rallavik.UI.Wpf.Base
             if (types.Length > 1)
             {
                 object viewModel = Create(types[1], sender, e);
-                // The view models close and read their view through View (DeviationStatisticsViewModel, PerioStatisticsViewModel).
+                // The view models close and read their view through View (DeviationStatisticsViewModel, PerioStatisticsViewModel,
+                // DistrictViewModel, BusinessResourceViewModel, DeviationsHistoryViewModel).
                 PropertyInfo viewProperty = types[1].GetProperty("View");
                 if (viewProperty != null && viewProperty.CanWrite && viewProperty.PropertyType.IsAssignableFrom(viewType))
                     viewProperty.SetValue(viewModel, view, null);

@@ -235,7 +235,7 @@ namespace Rallavik.UI.Wpf.ViewModel
                 return;
             // The command can still run while its button is disabled, so both the selection and
             // the service configuration are checked again here.
-            if (!_serviceController.IsColosseumServiceConfigured())
+            if (!_serviceController.IsBralaniaServiceConfigured())
                 return;
 
             var readyToSend = false;
@@ -270,7 +270,7 @@ namespace Rallavik.UI.Wpf.ViewModel
             try
             {
 
-                var service = _serviceController.GetColosseumDeviationClient();
+                var service = _serviceController.GetBralaniaDeviationClient();
                 var exportID = SelectedRow.ID;
 
                 // The statistics are reloaded for the chosen export ID before resending; Data is
@@ -296,7 +296,7 @@ namespace Rallavik.UI.Wpf.ViewModel
         {
             get
             {
-                return RowSelected && _serviceController.IsColosseumServiceConfigured();
+                return RowSelected && _serviceController.IsBralaniaServiceConfigured();
             }
         }
 

@@ -1,0 +1,13 @@
+namespace Rallavik.UI.Wpf.View
+{
+    /// <summary>
+    /// The resources of a business (written from BusinessResourceViewModel, which closes it through View).
+    /// </summary>
+    public partial class BusinessResourceView : Base.frmBase
+    {
+        public BusinessResourceView()
+        {
+            InitializeComponent();
+        }
+    }
+}

@@ -1,0 +1,13 @@
+namespace Rallavik.UI.Wpf.View
+{
+    /// <summary>
+    /// The district screen (written from DistrictViewModel, which closes it and owns its message boxes through View).
+    /// </summary>
+    public partial class DistrictView : Base.frmBase
+    {
+        public DistrictView()
+        {
+            InitializeComponent();
+        }
+    }
+}
