@@ -432,6 +432,13 @@ namespace OPUS.Main
         New = Create,
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
         Update = Modify,
+        // 006's frmCountyInvoicing asks SaveDataRow of the county journal before it invoices its rows: saving
+        // (creating and changing) data rows, the WRITE right.
+        SaveDataRow = WRITE,
+        // 006's list screen (BookingModelAndPreblockListViewModel) asks UpdateAll / UpdateSubordinate of the prescription
+        // lists: updating every list, or only the user's own; the scope rights All and Own (as ReadAll/ReadBusiness below).
+        UpdateAll = All,
+        UpdateSubordinate = Own,
         // 032's PatientUIBase (changing an SSN) and 055's SchedulerUI ask Change: the right to modify.
         Change = Modify,
         // 007's clsAccounts/clsAccountItem ask licence-type entities for these rights the way UpgradeSupport asks its
@@ -461,10 +468,7 @@ namespace OPUS.Main
         // 032's frmPriceGroup asks Full: full control.
         Full = FullControl,
         // 032's frmEmailSettings asks AddEdit of its save button and boxes: adding and editing, the WRITE right.
-        AddEdit = WRITE,
-        // 006's frmCountyInvoicing asks SaveDataRow of the county journal before it invoices its rows: saving
-        // (creating and changing) data rows, the WRITE right.
-        SaveDataRow = WRITE
+        AddEdit = WRITE
     }
 
     [Serializable]

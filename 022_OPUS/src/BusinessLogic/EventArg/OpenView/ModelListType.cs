@@ -10,5 +10,11 @@ namespace OPUS.BusinessLogic.EventArg.OpenView
 		Preblock,
 		PrescriptionLists,
         ListOfPriceLists,
+        // The names 006's list screen (BookingModelAndPreblockListViewModel) reads: the same lists (its titles are the
+        // *_Bookingmodel, *_Preblock, *_PrescriptionLists and *_ListOfPriceLists resources).
+        Bookingmodel = BookingModel,
+        Preblockmodel = Preblock,
+        Prescriptionlist = PrescriptionLists,
+        PriceList = ListOfPriceLists,
     }
 }
