@@ -63,6 +63,8 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },
                 { typeof(OpenDistrictEventArgs), new[] { "Rallavik.UI.Wpf.View.DistrictView", "Rallavik.UI.Wpf.ViewModel.DistrictViewModel" } },
                 { typeof(OpenBusinessResourceEventArgs), new[] { "Rallavik.UI.Wpf.View.BusinessResourceView", "Rallavik.UI.Wpf.ViewModel.BusinessResourceViewModel" } },
+                // a view model that opens its own window
+                { typeof(OpenBookingModelAndPreblockListEventArgs), new[] { "Rallavik.UI.Wpf.ViewModel.BookingModelAndPreblockListViewModel" } },
                 // pages, hosted in frmMdiChild
                 { typeof(OpenMessageCentralEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmMessageCentral" } },
                 { typeof(OpenIcelandSjukraEventArgs), new[] { "Rallavik.UI.Wpf.View.IcelandSjukraView" } },

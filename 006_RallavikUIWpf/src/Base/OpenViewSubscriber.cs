@@ -12,7 +12,8 @@ namespace Rallavik.UI.Wpf.Base
     /// Written from its callers: the screens post OPUS.BusinessLogic.EventArg.OpenView.*EventArgs through the
     /// MessageBroker and read the results back from the args after PostMessage returns. This subscriber opens the
     /// WPF screen of each args type: the screen takes the args in its constructor (or BindData, or a view model
-    /// that becomes its DataContext); a Window is shown modal, a Page is hosted in frmMdiChild under the main form.
+    /// that becomes its DataContext); a Window is shown modal, a Page is hosted in frmMdiChild under the main form; a view
+    /// model that opens its own window (BookingModelAndPreblockListViewModel) is only created.
     /// </summary>
     public partial class OpenViewSubscriber : ISubscriber
     {
@@ -23,6 +24,8 @@ namespace Rallavik.UI.Wpf.Base
         private static readonly Dictionary<Type, string[]> Views = new Dictionary<Type, string[]>
         {
             { typeof(OpenActivityAuditEventArgs), new[] { "Windows.frmActivityAudit" } },
+            // The view model creates, shows and closes its own view (BookingModelAndPreblockListView).
+            { typeof(OpenBookingModelAndPreblockListEventArgs), new[] { "ViewModel.BookingModelAndPreblockListViewModel" } },
             { typeof(OpenBusinessResourceEventArgs), new[] { "View.BusinessResourceView", "ViewModel.BusinessResourceViewModel" } },
             { typeof(OpenCountyInvoicingEventArgs), new[] { "Windows.frmCountyInvoicing" } },
             { typeof(OpenCustomerEventArgs), new[] { "Windows.ActorAdministration.frmCustomer" } },
@@ -98,7 +101,10 @@ namespace Rallavik.UI.Wpf.Base
                 window.ShowDialog();
                 return;
             }
-            HostPage((Page)view);
+            // A view model that shows its own window has done so in its constructor.
+            Page page = view as Page;
+            if (page != null)
+                HostPage(page);
         }
 
         /// <summary>
