@@ -19,6 +19,8 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
         SIK_FEIL = 9,
         // 032's e-prescription helper names OK AllGood; PatientNotSubscribed has no FM code in the first commit (new).
         AllGood = OK,
-        PatientNotSubscribed = 10
+        PatientNotSubscribed = 10,
+        // 006's e-prescription list (EprescriptionNorwayViewModel) names OK NoErrorOccurred.
+        NoErrorOccurred = OK
     }
 }
