@@ -63,6 +63,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },
                 { typeof(OpenDistrictEventArgs), new[] { "Rallavik.UI.Wpf.View.DistrictView", "Rallavik.UI.Wpf.ViewModel.DistrictViewModel" } },
                 { typeof(OpenBusinessResourceEventArgs), new[] { "Rallavik.UI.Wpf.View.BusinessResourceView", "Rallavik.UI.Wpf.ViewModel.BusinessResourceViewModel" } },
+                { typeof(OpenEprescriptionNorwayEventArgs), new[] { "Rallavik.UI.Wpf.View.EprescriptionNorwayView", "Rallavik.UI.Wpf.ViewModel.EprescriptionNorwayViewModel" } },
                 // a view model that opens its own window
                 { typeof(OpenBookingModelAndPreblockListEventArgs), new[] { "Rallavik.UI.Wpf.ViewModel.BookingModelAndPreblockListViewModel" } },
                 // pages, hosted in frmMdiChild

@@ -34,6 +34,7 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenDialogueEventArgs), new[] { "Windows.frmDialogue" } },
             { typeof(OpenDistrictEventArgs), new[] { "View.DistrictView", "ViewModel.DistrictViewModel" } },
             { typeof(OpenEconomicScedularStatisticsEventArgs), new[] { "Windows.frmEconomicScedularStatistic" } },
+            { typeof(OpenEprescriptionNorwayEventArgs), new[] { "View.EprescriptionNorwayView", "ViewModel.EprescriptionNorwayViewModel" } },
             { typeof(OpenFileManagementFKEventArgs), new[] { "Windows.FKFileManagement" } },
             { typeof(OpenIcelandSjukraEventArgs), new[] { "View.IcelandSjukraView" } },
             { typeof(OpenMessageCentralEventArgs), new[] { "Windows.frmMessageCentral" } },
@@ -88,7 +89,7 @@ namespace Rallavik.UI.Wpf.Base
             {
                 object viewModel = Create(types[1], sender, e);
                 // The view models close and read their view through View (DeviationStatisticsViewModel, PerioStatisticsViewModel,
-                // DistrictViewModel, BusinessResourceViewModel, DeviationsHistoryViewModel).
+                // DistrictViewModel, BusinessResourceViewModel, DeviationsHistoryViewModel, EprescriptionNorwayViewModel).
                 PropertyInfo viewProperty = types[1].GetProperty("View");
                 if (viewProperty != null && viewProperty.CanWrite && viewProperty.PropertyType.IsAssignableFrom(viewType))
                     viewProperty.SetValue(viewModel, view, null);

@@ -9,7 +9,6 @@ using OPUS.BusinessLogic.Entities.Eprescription;
 using System.Windows.Input;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.BusinessLogic.EventArg.OpenView;
-using OPUS.BusinessLogic.Entities.Patient;
 using OPUS.UI.General;
 
 namespace Rallavik.UI.Wpf.ViewModel

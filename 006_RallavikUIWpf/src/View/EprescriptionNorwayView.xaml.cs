@@ -1,0 +1,13 @@
+namespace Rallavik.UI.Wpf.View
+{
+    /// <summary>
+    /// A patient's e-prescriptions (written from EprescriptionNorwayViewModel, which closes it through View).
+    /// </summary>
+    public partial class EprescriptionNorwayView : Base.frmBase
+    {
+        public EprescriptionNorwayView()
+        {
+            InitializeComponent();
+        }
+    }
+}
