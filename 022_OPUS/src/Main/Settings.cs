@@ -260,8 +260,9 @@ namespace OPUS.Main
         // the resources of the same clinic). The value is new: no SQL or seed data of the first commit names it.
         BookingModeProvider = 49,
         // 006's free-time search (frmSearchFreeWorkPeriods) without a booking: the search starts with the employees of the
-        // planner's resources selected under all clinics. The value is new: no SQL or seed data of the first commit names it.
-        StandardBusinessIsSelectedResource = 51,
+        // planner's resources selected under all clinics. The value is new: no SQL or seed data of the first commit names it
+        // (60, clear of the new 50/51 that 055's grid and frmScheduler take).
+        StandardBusinessIsSelectedResource = 60,
         // The short names of 055's scheduler settings form (frmSchedulerSetting) and the grid, for the settings above
         // in the same order (show in booking, its order, moved appointments, week button, icons, call centre ...).
         shwPatientNo = DisplayPatientNumberInBooking,
