@@ -12,7 +12,8 @@ namespace Rallavik.UI.Wpf.Base
     /// Written from its callers: the screens post OPUS.BusinessLogic.EventArg.OpenView.*EventArgs through the
     /// MessageBroker and read the results back from the args after PostMessage returns. This subscriber opens the
     /// WPF screen of each args type: the screen takes the args in its constructor (or BindData, or a view model
-    /// that becomes its DataContext); a Window is shown modal, a Page is hosted in frmMdiChild under the main form.
+    /// that becomes its DataContext); a Window is shown modal, a Page is hosted in frmMdiChild under the main form; a view
+    /// model that opens its own window (BookingModelAndPreblockListViewModel) is only created.
     /// </summary>
     public partial class OpenViewSubscriber : ISubscriber
     {
@@ -23,11 +24,17 @@ namespace Rallavik.UI.Wpf.Base
         private static readonly Dictionary<Type, string[]> Views = new Dictionary<Type, string[]>
         {
             { typeof(OpenActivityAuditEventArgs), new[] { "Windows.frmActivityAudit" } },
+            // The view model creates, shows and closes its own view (BookingModelAndPreblockListView).
+            { typeof(OpenBookingModelAndPreblockListEventArgs), new[] { "ViewModel.BookingModelAndPreblockListViewModel" } },
+            { typeof(OpenBusinessResourceEventArgs), new[] { "View.BusinessResourceView", "ViewModel.BusinessResourceViewModel" } },
             { typeof(OpenCountyInvoicingEventArgs), new[] { "Windows.frmCountyInvoicing" } },
             { typeof(OpenCustomerEventArgs), new[] { "Windows.ActorAdministration.frmCustomer" } },
             { typeof(OpenDeviationStatisticsEventArgs), new[] { "View.DeviationStatisticsView", "ViewModel.DeviationStatisticsViewModel" } },
+            { typeof(OpenDeviationsHistoryEventArgs), new[] { "View.DeviationsHistory", "ViewModel.DeviationsHistoryViewModel" } },
             { typeof(OpenDialogueEventArgs), new[] { "Windows.frmDialogue" } },
+            { typeof(OpenDistrictEventArgs), new[] { "View.DistrictView", "ViewModel.DistrictViewModel" } },
             { typeof(OpenEconomicScedularStatisticsEventArgs), new[] { "Windows.frmEconomicScedularStatistic" } },
+            { typeof(OpenEprescriptionNorwayEventArgs), new[] { "View.EprescriptionNorwayView", "ViewModel.EprescriptionNorwayViewModel" } },
             { typeof(OpenFileManagementFKEventArgs), new[] { "Windows.FKFileManagement" } },
             { typeof(OpenIcelandSjukraEventArgs), new[] { "View.IcelandSjukraView" } },
             { typeof(OpenMessageCentralEventArgs), new[] { "Windows.frmMessageCentral" } },
@@ -81,7 +88,8 @@ namespace Rallavik.UI.Wpf.Base
             if (types.Length > 1)
             {
                 object viewModel = Create(types[1], sender, e);
-                // The view models close and read their view through View (DeviationStatisticsViewModel, PerioStatisticsViewModel).
+                // The view models close and read their view through View (DeviationStatisticsViewModel, PerioStatisticsViewModel,
+                // DistrictViewModel, BusinessResourceViewModel, DeviationsHistoryViewModel, EprescriptionNorwayViewModel).
                 PropertyInfo viewProperty = types[1].GetProperty("View");
                 if (viewProperty != null && viewProperty.CanWrite && viewProperty.PropertyType.IsAssignableFrom(viewType))
                     viewProperty.SetValue(viewModel, view, null);
@@ -94,7 +102,10 @@ namespace Rallavik.UI.Wpf.Base
                 window.ShowDialog();
                 return;
             }
-            HostPage((Page)view);
+            // A view model that shows its own window has done so in its constructor.
+            Page page = view as Page;
+            if (page != null)
+                HostPage(page);
         }
 
         /// <summary>

@@ -432,6 +432,13 @@ namespace OPUS.Main
         New = Create,
         // Written from callers (049 Application, 007 Notatblokk, 018, 055): updating is the Modify right.
         Update = Modify,
+        // 006's frmCountyInvoicing asks SaveDataRow of the county journal before it invoices its rows: saving
+        // (creating and changing) data rows, the WRITE right.
+        SaveDataRow = WRITE,
+        // 006's list screen (BookingModelAndPreblockListViewModel) asks UpdateAll / UpdateSubordinate of the prescription
+        // lists: updating every list, or only the user's own; the scope rights All and Own (as ReadAll/ReadBusiness below).
+        UpdateAll = All,
+        UpdateSubordinate = Own,
         // 032's PatientUIBase (changing an SSN) and 055's SchedulerUI ask Change: the right to modify.
         Change = Modify,
         // 007's clsAccounts/clsAccountItem ask licence-type entities for these rights the way UpgradeSupport asks its
