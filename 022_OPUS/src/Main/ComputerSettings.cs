@@ -52,6 +52,12 @@ namespace OPUS.Main
         CatLastSequenceNumber = 21,
         DOFTransferFile = 22,
         DanmarkTransferFile = 23,
-        SETVRTransferFile = 24
+        SETVRTransferFile = 24,
+        // 007's rpt_TSkjema (the technician slip) reads the slip's patient settings of group 11000 under these names:
+        // the full personal number, the birth date in its place and the phone, as frmOPUS stores them (Tekniker
+        // CustomerSSN, PasFDato, PasFTel).
+        FullPatNum = TeknikerCustomerSSN,
+        BirthDateReplacePatNo = TeknikerPasFDato,
+        PatPhoneDsk = TeknikerPasFTel
     }
 }

@@ -17,6 +17,16 @@ namespace OPUS.Main
         Receptionist = 12,
         Administrator = 13,
         // 007's modFinsk asks for the hygienist under this name: DentalHygienist.
-        Hygienist = DentalHygienist
+        Hygienist = DentalHygienist,
+        // 007's Finnish Kela reports (rptFiKelaSV126 and its copies, rptFiKelaSV3SHS) ask for the dentist and the hygienist
+        // under these names, each in the same test (dentist with the patient's insurance, hygienist unless the patient
+        // declines): the same two types.
+        DentalHygiene = DentalHygienist,
+        Dental_Hygienist = DentalHygienist,
+        MouthHygienist = DentalHygienist,
+        Tannlege = Dentist,
+        Tannpleier = DentalHygienist,
+        Engangsstønad = Dentist,
+        Helsesøster = DentalHygienist
     }
 }

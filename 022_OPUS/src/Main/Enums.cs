@@ -161,6 +161,10 @@ namespace OPUS.Main
         Holland = 0x2000000,
         // 007's InngGiro2 reads Norway under this name.
         NO_Norway = Norway,
+        // 007's JOURNAL1.Flater writes tooth surfaces after ISO 3950 in this country (as Iceland's Sjukra claims and
+        // rptIsFaktura do); it compares UpgradeSupport.OpusLang with it, which gives Iceland no index of its own in this
+        // version, so the other branch runs.
+        ISO3950 = Iceland,
         // Read by 007's Reseptutskrift (the prescription layouts per country): England and NotDefined are the United
         // Kingdom and no country; Estonia, Germany, Bosnia and Herzegovina and Wuestenrot have no value in the first
         // commit: new bits that no OpusBuild flag uses.
@@ -274,7 +278,9 @@ namespace OPUS.Main
         // University type under another name.
         SEAM_HIU = University,
         // 032's PatientUIBase sends Sectra messages only in the Norwegian DentalCare type; stands nowhere: new bit.
-        DentalCare = 131072
+        DentalCare = 131072,
+        // 007's rptTilbud prints the company's own report texts in this minor type (with language 0); stands nowhere: new bit.
+        TannlegeOPUS = 262144
     }
 
     [Serializable]

@@ -12,6 +12,8 @@ namespace OPUS.Main
 		PriceCode = 2, 
 		Taxa = 3, 
 		PayerInvoice = 4,
-		UPDATE = 5 
+		UPDATE = 5,
+		// 007's rptSFaktura prints the InternalCode column for it, as DentalFetcher does for ProductID: the same type.
+		Internal = ProductID
 	};
 }

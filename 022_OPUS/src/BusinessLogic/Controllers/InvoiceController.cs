@@ -1,5 +1,5 @@
 // Written from its callers (022's SveaFinansController, 007's Journal EHF-reference change): invoice updates over
-// InvoiceAccessor.
+// InvoiceAccessor; the business settings for 007's Swedish invoices.
 using System;
 using OPUS.BusinessLogic.DA.ADO;
 
@@ -23,6 +23,14 @@ namespace OPUS.BusinessLogic.Controllers
         public void UpdateEHFReference(int invoiceID, string ehfReference)
         {
             _accessor.UpdateEHFReference(invoiceID, ehfReference);
+        }
+
+        /// <summary>
+        /// The business's settings row (007's rptSFaktura_KI/rptSDelfaktura_KI read its AccountType).
+        /// </summary>
+        public System.Data.DataTable GetBusinessSettings(int busID)
+        {
+            return _accessor.GetBusinessSettings(busID);
         }
     }
 }
