@@ -13,7 +13,8 @@ namespace DataDynamics.ActiveReports
 
     /// <summary>What the engine does after a section's Format event: print it, move the layout on, fetch the next record.</summary>
     [Flags]
-    public enum LayoutAction { MoveLayout = 1, NextRecord = 2, PrintSection = 4 }
+    // Skip and ClearLayout (007's rptPatientInfo): the pass neither prints, moves nor goes on to the next record.
+    public enum LayoutAction { Skip = 0, MoveLayout = 1, NextRecord = 2, PrintSection = 4, ClearLayout = 8 }
 
     public enum SizeModes { Clip = 0, Stretch = 1, Zoom = 2 }
 
