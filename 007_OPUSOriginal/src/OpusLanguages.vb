@@ -36,3 +36,15 @@ Friend Enum Lang As Short
     SWE = 2
     FIN = 3
 End Enum
+
+' rptJournal compares OpusLang with Norsk.eLanguage: the same language indexes under the country names (Iceland has no
+' index of its own in this version's OpusLang, see RallavikLangType.IS above, so Island takes the same new value).
+Partial Module Norsk
+    Friend Enum eLanguage As Short
+        Danmark = 0
+        Norge = 1
+        Sverige = 2
+        Finland = 3
+        Island = 6
+    End Enum
+End Module

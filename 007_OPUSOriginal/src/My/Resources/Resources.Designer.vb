@@ -1269,5 +1269,14 @@ Namespace My.Resources
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to rpt_CreditInoivce_Text (rptIsFaktura's credit-note heading).
+        '''</summary>
+        Friend ReadOnly Property rpt_CreditInoivce_Text() As String
+            Get
+                Return ResourceManager.GetString("rpt_CreditInoivce_Text", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace
