@@ -1,0 +1,40 @@
+Imports System.Linq
+Imports System.Windows.Forms
+Imports DataDynamics.ActiveReports
+Imports OPUS.Original
+Imports Xunit
+
+' A report run through the code that prints it: Norsk.SkrivNoSamleregning20 is what the main window's HELFO menu (056
+' frmOPUS, "blank collective claim") and 023's cls_HELFO call. With FaktID 0 it fills no invoice, runs the blank NAV
+' 05-06.22 form on the ActiveReports stand-in and hands the report back; without a login its last step
+' (WkrPrint.IniWorker) ends in the program's own error box, which the timer here closes.
+Public Class ReportRunTests
+
+    <Fact>
+    Public Sub BlankHelfoCollectiveClaimRunsFromNorskIntoItsDocument()
+        Dim shown As New System.Collections.Generic.List(Of String)
+        Dim rpt As ActiveReport
+        Using closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                            shown.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
+                                            f.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            rpt = Norsk.SkrivNoSamleregning20(0, False, Norsk.OpusNInsuranceSystem.IS2020)
+        End Using
+
+        Assert.IsType(Of rptNoTSamleregning20)(rpt)
+        Assert.Equal(1, rpt.Document.Pages.Count)
+        Dim texts = rpt.Document.Pages(0).Texts.Select(Function(t) t.Text).ToArray()
+        Assert.Contains("SAMLEREGNING Tannlegebehandling", texts)
+        Assert.Contains("Samlet krav", texts)
+        ' A blank claim: no amount is filled in.
+        Assert.DoesNotContain(texts, Function(t) IsNumeric(t) AndAlso CDec(t) <> 0)
+        ' The only message is the error of the worker restore after the run.
+        Assert.All(shown, Sub(m) Assert.Contains("Norsk.SkrivNoSamleregning20", m))
+    End Sub
+
+End Class
