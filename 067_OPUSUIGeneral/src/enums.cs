@@ -174,7 +174,9 @@ namespace OPUS.UI.General
         UI_Health,
         PatientHealthHistory,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
-        PrintOrPreview = PrintPreview
+        PrintOrPreview = PrintPreview,
+        // 007's modFaktura prints the Finnish gathered invoice (rptFSamling, "kassasamling") with it: the GatheredInvoice type.
+        rptFKassasamling = GatheredInvoice
 	}
 
 	/// <summary>
