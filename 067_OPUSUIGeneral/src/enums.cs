@@ -176,7 +176,10 @@ namespace OPUS.UI.General
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
         // 007's modFaktura prints the Finnish gathered invoice (rptFSamling, "kassasamling") with it: the GatheredInvoice type.
-        rptFKassasamling = GatheredInvoice
+        rptFKassasamling = GatheredInvoice,
+        // 007's epicrises, Kela forms and NAV forms (and 049's dental examination) print as a plain report with it: the
+        // Standard profile (7000) that every other report uses.
+        Report = Standard
 	}
 
 	/// <summary>
