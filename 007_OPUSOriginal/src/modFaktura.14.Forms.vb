@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modFaktura.14.vb; they wait for members of left-out code FinnTekst, PrintFGatheredInvoices_SV132, PrintFGatheredInvoices_SV3, PrintReport.
+' Left out: members moved unchanged out of modFaktura.14.vb; PrintFInvoice waits for the report rptFFaktura (stands nowhere), SaveOCR, PrintType.BillPrinterStandardA4/A5 (stand nowhere) and its addressHistory local.
 Imports System.Data.SqlClient
 Imports TSystem.Common
 Imports OPUS.UI.General
@@ -443,17 +443,4 @@ Partial Module modFaktura
 
     End Sub
 
-    ''' <summary>
-    ''' Only language 3 prints anything here. SV132 items are printed first, and only when the
-    ''' invoice has any, then the SV3 print always follows.
-    ''' </summary>
-    Public Sub PrintGatheredFinnishInvoices(ByVal lngFaktID As Integer, Optional ByRef bSwedish As Boolean = False)
-        Select Case OpusLang
-            Case 3
-                If InvoiceHasSv132Items(lngFaktID) Then
-                    Call PrintFGatheredInvoices_SV132(lngFaktID, bSwedish)
-                End If
-                Call PrintFGatheredInvoices_SV3(lngFaktID, bSwedish)
-        End Select
-    End Sub
 End Module

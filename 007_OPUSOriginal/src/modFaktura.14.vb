@@ -36,4 +36,18 @@ Partial Public Module modFaktura
         rs.Close()
     End Function
 
+
+    ''' <summary>
+    ''' Only language 3 prints anything here. SV132 items are printed first, and only when the
+    ''' invoice has any, then the SV3 print always follows.
+    ''' </summary>
+    Public Sub PrintGatheredFinnishInvoices(ByVal lngFaktID As Integer, Optional ByRef bSwedish As Boolean = False)
+        Select Case OpusLang
+            Case 3
+                If InvoiceHasSv132Items(lngFaktID) Then
+                    Call PrintFGatheredInvoices_SV132(lngFaktID, bSwedish)
+                End If
+                Call PrintFGatheredInvoices_SV3(lngFaktID, bSwedish)
+        End Select
+    End Sub
 End Module

@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modPrintOuts.vb; they wait for the forms/reports HenvNy, frm_Tekniker, frm_TraumeD, frm_TraumeU, rptPatientInfo (issues 14, 15); members of left-out code CreatePersonalNumber, OpusSetting, PatOnWaitingList, PatShortNotice, PrintEndo, PrintEpicrisis2, PrintParod, PrintReport.
+' Left out: members moved unchanged out of modPrintOuts.vb; they wait for the forms HenvNy, frm_Tekniker, frm_TraumeD, frm_TraumeU, frm_rptEndo, frm_rptJournal (issue 14); members of left-out code PrintEpicrisis2, PrintParod, modGeneral.PrintReport; OpusSettingCategory/OpusSettingNumber and PrintType.GENERAL stand nowhere.
 Imports System.Data.SqlClient
 Imports OPUS.BusinessLogic
 Imports OPUS.Data.Main
@@ -380,35 +380,6 @@ Partial Module modPrintOuts
     rpt = Nothing
   End Sub
 
-  Private Sub PrintEpicrisisTrauma()
-    Dim sSQL As String
-    Dim rs As ADODB.Recordset
-    Dim iRefTBID As Integer
-    Dim iTraumeSID As Integer
-    Dim bAutoPrint As Boolean
-    sSQL = "SELECT RefTBID, T.SID AS TraumeSID FROM Journal AS J LEFT JOIN rptEndo AS T ON J.RefTBID = T.ID WHERE Kode IN (" & 22805 & ") AND J.PID = " & GLBPID
-    rs = New ADODB.Recordset
-
-    rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-    If rs.EOF = False Then
-      While rs.EOF = False
-
-        If (rs.Fields("RefTBID").Value <> 0) Then
-          With rs.Fields("RefTBID")
-            iRefTBID = .Value
-            iTraumeSID = IkkeNull(rs.Fields("TraumeSID").Value)
-            bAutoPrint = True
-            PrintEndo(iRefTBID, iTraumeSID, bAutoPrint)
-          End With
-        End If
-
-        rs.MoveNext()
-      End While
-    End If
-
-    rs.Close()
-    rs = Nothing
-  End Sub
 
   Private Sub PrintEpicrisisGeneral()
     Dim sSQL As String

@@ -67,4 +67,34 @@ Partial Public Module modPrintOuts
     GLBLong = 0
     GLBString = ""
   End Sub
+
+  Private Sub PrintEpicrisisTrauma()
+    Dim sSQL As String
+    Dim rs As ADODB.Recordset
+    Dim iRefTBID As Integer
+    Dim iTraumeSID As Integer
+    Dim bAutoPrint As Boolean
+    sSQL = "SELECT RefTBID, T.SID AS TraumeSID FROM Journal AS J LEFT JOIN rptEndo AS T ON J.RefTBID = T.ID WHERE Kode IN (" & 22805 & ") AND J.PID = " & GLBPID
+    rs = New ADODB.Recordset
+
+    rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+    If rs.EOF = False Then
+      While rs.EOF = False
+
+        If (rs.Fields("RefTBID").Value <> 0) Then
+          With rs.Fields("RefTBID")
+            iRefTBID = .Value
+            iTraumeSID = IkkeNull(rs.Fields("TraumeSID").Value)
+            bAutoPrint = True
+            PrintEndo(iRefTBID, iTraumeSID, bAutoPrint)
+          End With
+        End If
+
+        rs.MoveNext()
+      End While
+    End If
+
+    rs.Close()
+    rs = Nothing
+  End Sub
 End Module
