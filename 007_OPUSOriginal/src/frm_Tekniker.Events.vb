@@ -91,4 +91,22 @@ Partial Friend Class frm_Tekniker
         IsDirty = True
     End Sub
 
+
+    ' Written for the shared EVENTS list (s5-ev7): Export writes the order (TSkjema ID) with its patient and journal notes
+    ' into a new export file for the technician it goes to (TilID, the order's KID).
+    Private Sub cmdEksport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEksport.Click
+        If ID > 0 Then Export(TilID, ID)
+    End Sub
+
+    ' The time fields are masked ("__:__"); entering one selects its text, as selText does for text boxes.
+    Private Sub txtKlokke_GotFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKlokke.GotFocus
+        txtKlokke.SelectionStart = 0
+        txtKlokke.SelectionLength = Len(txtKlokke.Text)
+    End Sub
+
+    Private Sub txtPKlokke_GotFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPKlokke.GotFocus
+        txtPKlokke.SelectionStart = 0
+        txtPKlokke.SelectionLength = Len(txtPKlokke.Text)
+    End Sub
+
 End Class
