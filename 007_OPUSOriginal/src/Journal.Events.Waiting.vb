@@ -1,0 +1,290 @@
+Option Strict Off
+Option Explicit On
+' Left out: Journal's handlers written for the shared EVENTS list (issue 14) that wait, like the members they call,
+' in Journal.Gaps.vb/Journal.Forms.vb: InitNyJrLn (frmJrLinje and the forms its comment names), VelgFraBase (PasVelg),
+' ShowRightClickMenu (Permission.ElderixDoChangeJournal), VisTenner, MotEpikrise_Click/OpenReceivedReferal
+' (frmMottaHenvisning), the remittance and dialogue members (RemittanceFormModesEnum, DialogueStatusEnum members),
+' modKjOrt's print members (modKjOrt.Forms.vb), the form frm_KjOrtBilder (forms, issue 14) and frm_rptJournal (stands nowhere).
+Imports OPUS.Global
+Partial Public Class Journal
+    Inherits OPUS.UI.General.frmBase
+
+#Region "Filters: the grid is fetched again with the boxes' new state"
+    ' VelgFraBase reads the filter boxes (chkVis1_4 planned steps, chkVis1_6 deleted rows, chkVis1_7 teeth, chkVis2_1..5
+    ' the sums), so a click fetches the grid again.
+    Private Sub chkVis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _
+        chkVis1_1.Click, _
+        chkVis1_2.Click, _
+        chkVis1_3.Click, _
+        chkVis1_4.Click, _
+        chkVis1_5.Click, _
+        chkVis1_6.Click, _
+        chkVis1_7.Click, _
+        chkVis2_1.Click, _
+        chkVis2_2.Click, _
+        chkVis2_3.Click, _
+        chkVis2_4.Click, _
+        chkVis2_5.Click, _
+        chkVis2_6.Click, _
+        chkVis2_7.Click, _
+        chkVis2_8.Click, _
+        chkVis2_9.Click, _
+        chkVis2_10.Click, _
+        chkVis2_11.Click, _
+        chkVis2_12.Click, _
+        chkVis2_13.Click, _
+        chkVis2_14.Click, _
+        chkVis2_15.Click, _
+        chkVis2_16.Click
+        VelgFraBase(True, False)
+    End Sub
+
+#End Region
+
+#Region "New journal lines"
+    ' Graded caries (KariesM, opened by cmdDiag11 in graded mode): grade N of code 10000 goes in CodeY, as the record
+    ' graphics' caries menu raises {10000, N, 2}; then the refresh of cmdDiag_MouseDown.
+    Friend Sub _mKaries_1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_1.Click
+        InitNyJrLn(10000, 0, False, 1, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+    Friend Sub _mKaries_1_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_1.Popup
+        _mKaries_1_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub _mKaries_2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_2.Click
+        InitNyJrLn(10000, 0, False, 2, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+    Friend Sub _mKaries_2_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_2.Popup
+        _mKaries_2_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub _mKaries_3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_3.Click
+        InitNyJrLn(10000, 0, False, 3, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+    Friend Sub _mKaries_3_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_3.Popup
+        _mKaries_3_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub _mKaries_4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_4.Click
+        InitNyJrLn(10000, 0, False, 4, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+    Friend Sub _mKaries_4_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_4.Popup
+        _mKaries_4_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub _mKaries_5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_5.Click
+        InitNyJrLn(10000, 0, False, 5, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+    Friend Sub _mKaries_5_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_5.Popup
+        _mKaries_5_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub _mKaries_6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_6.Click
+        InitNyJrLn(10000, 0, False, 6, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+    Friend Sub _mKaries_6_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_6.Popup
+        _mKaries_6_Click(eventSender, eventArgs)
+    End Sub
+
+    Private Sub RefreshAfterNewLine()
+        VisTenner()
+        VelgFraBase(True, False)
+        OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
+    End Sub
+
+    ' Findings (mFunn, from cmdFunn1): general, endo, perio, as the therapy menu's 30100/30101/30102.
+    Friend Sub mFGen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFGen.Click
+        InitNyJrLn(30000, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mFGen_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFGen.Popup
+        mFGen_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mFEndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFEndo.Click
+        InitNyJrLn(30001, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mFEndo_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFEndo.Popup
+        mFEndo_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mFPerio_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFPerio.Click
+        InitNyJrLn(30002, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mFPerio_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFPerio.Popup
+        mFPerio_Click(eventSender, eventArgs)
+    End Sub
+
+    ' Epicrises and referrals as InitNyJrLn builds them: 22803 general (frmEpicrisis), 22806 surgery, 22801 endo
+    ' (frm_rptEndo), 22100 referral (HenvNy).
+    Friend Sub mGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mGenEpi.Click
+        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mGenEpi_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mGenEpi.Popup
+        mGenEpi_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGenEpi.Click
+        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mnuGenEpi_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGenEpi.Popup
+        mnuGenEpi_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub GenEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GenEpikrise.Click
+        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub GenEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GenEpikrise.Popup
+        GenEpikrise_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mSurgeryEpicrisis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSurgeryEpicrisis.Click
+        InitNyJrLn(22806, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mSurgeryEpicrisis_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSurgeryEpicrisis.Popup
+        mSurgeryEpicrisis_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mEpiEndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEpiEndo.Click
+        InitNyJrLn(22801, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mEpiEndo_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEpiEndo.Popup
+        mEpiEndo_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisning.Click
+        InitNyJrLn(22100, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisning.Popup
+        mHenvisning_Click(eventSender, eventArgs)
+    End Sub
+
+    ' A treatment chosen in the record graphics: {code, sub-value (caries grade), action}.
+    Private Sub JournalStatus1_TreatmentSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.TreatmentSelected
+        InitNyJrLn(CShort(e(0)), 0, False, CShort(e(1)), Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
+    ' A received epicrisis or referral is registered as MotEpikrise and OpenReceivedReferal do.
+    Friend Sub mMotEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mMotEpikrise.Click
+        MotEpikrise_Click(eventSender, eventArgs)
+    End Sub
+    Friend Sub mMotEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mMotEpikrise.Popup
+        mMotEpikrise_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuMottattGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattGenEpi.Click
+        MotEpikrise_Click(eventSender, eventArgs)
+    End Sub
+    Friend Sub mnuMottattGenEpi_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattGenEpi.Popup
+        mnuMottattGenEpi_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuMottattHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisning.Click
+        OpenReceivedReferal()
+    End Sub
+    Friend Sub mnuMottattHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisning.Popup
+        mnuMottattHenvisning_Click(eventSender, eventArgs)
+    End Sub
+
+#End Region
+
+#Region "Menu choices that open what their names carry"
+    Friend Sub mnuRemittanceHalsonet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceHalsonet.Click
+        ShowRemittanceHalsonet()
+    End Sub
+
+    Friend Sub mnuRemittanceResponse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceResponse.Click
+        ShowRemittanceResponse()
+    End Sub
+
+    Friend Sub mnuRemittanceCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceCancel.Click
+        CancelRemittance()
+    End Sub
+
+    Friend Sub mnuShowDialogue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowDialogue.Click
+        ShowElectronicDialogue()
+    End Sub
+
+    Friend Sub mnuPrintDialogue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDialogue.Click
+        PrintElectronicDialogue()
+    End Sub
+
+    ' The treatment agreement of the row, as mnuVisKjOrtBehAvtale shows it.
+    Friend Sub mnuHentKjOrtBehAvtale_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehAvtale.Click
+        PrintBehAvtale(objJr.rs.Fields("RefTBID").Value, False, "", "", True, False)
+    End Sub
+    Friend Sub mnuHentKjOrtBehAvtale_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehAvtale.Popup
+        mnuHentKjOrtBehAvtale_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The orthodontic lists (modKjOrt): 0 lists all rows.
+    Friend Sub mnuPrintMaterialList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintMaterialList.Click
+        modKjOrt.PrintMatrListe(0)
+    End Sub
+    Friend Sub mnuPrintMaterialList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintMaterialList.Popup
+        mnuPrintMaterialList_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintTreatmList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintTreatmList.Click
+        modKjOrt.PrintTreatmList(0)
+    End Sub
+    Friend Sub mnuPrintTreatmList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintTreatmList.Popup
+        mnuPrintTreatmList_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintXrayList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintXrayList.Click
+        modKjOrt.PrintXRayList(0)
+    End Sub
+    Friend Sub mnuPrintXrayList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintXrayList.Popup
+        mnuPrintXrayList_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The journal printout dialog, as the planned print's patient list opens it.
+    Friend Sub JournalM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Click
+        Dim frmJrn As New frm_rptJournal
+        frmJrn.ShowDialog()
+    End Sub
+    Friend Sub JournalM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Popup
+        JournalM_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The row's amount (frmEndreJrBel writes it into objJr.rs); the grid is fetched again, as after the row menu.
+    Friend Sub mAEndreBel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBel.Click
+        Dim f As New frmEndreJrBel
+        f.ShowDialog()
+        VelgFraBase(True, False)
+    End Sub
+    Friend Sub mAEndreBel_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBel.Popup
+        mAEndreBel_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The orthodontic picture (frm_KjOrtBilder).
+    Friend Sub mnuJourBildeSeEndre_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuJourBildeSeEndre.Click
+        frm_KjOrtBilder.DefInstance.ShowDialog()
+    End Sub
+    Friend Sub mnuJourBildeSeEndre_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuJourBildeSeEndre.Popup
+        mnuJourBildeSeEndre_Click(eventSender, eventArgs)
+    End Sub
+
+    Private Sub cmdKjEndreBilde_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdKjEndreBilde.Click
+        frm_KjOrtBilder.DefInstance.ShowDialog()
+    End Sub
+
+    Private Sub kjBilde_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles kjBilde.DoubleClick
+        frm_KjOrtBilder.DefInstance.ShowDialog()
+    End Sub
+
+    ' A mouse button released over the grid opens the row menus (ShowRightClickMenu) for the cell under the pointer.
+    Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DV.MouseUp
+        Dim hit As DataGridView.HitTestInfo = DV.HitTest(e.X, e.Y)
+        ShowRightClickMenu(hit.RowIndex, hit.ColumnIndex, e.Button)
+    End Sub
+
+#End Region
+End Class

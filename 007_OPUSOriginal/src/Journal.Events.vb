@@ -1,0 +1,302 @@
+Option Strict Off
+Option Explicit On
+' Journal's event handlers that no piece holds (shared EVENTS list, issue 14), written from their names and the form's
+' code. Menu items of the VB6 kind (a Click and a Popup) tell the code that showed their menu which item was chosen
+' through GLBLong, as the standing ones in Journal.frm.3.vb do, and their Popup forwards to the Click; the codes are the
+' ones the standing readers act on (cmdStart_Action, DailyNoticePopup, ShowRightClickMenu). Items whose names carry a
+' screen or routine that stands open it. The handlers that add journal lines (InitNyJrLn), fetch the grid again
+' (VelgFraBase) or open left-out forms wait in Journal.Events.Waiting.vb.
+Imports OPUS.Global
+Partial Public Class Journal
+    Inherits OPUS.UI.General.frmBase
+
+#Region "Menu choices read back through GLBLong"
+    ' Dagens aksjon (VelgM, cmdStart 9 in cmdStart_Action): 1 starts the registration again, 2 marks the 20 milk teeth,
+    ' 4 all upper, 5 all lower, 6 the 28 teeth.
+    Friend Sub AvbrytM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AvbrytM.Click
+        GLBLong = 1
+    End Sub
+    Friend Sub AvbrytM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AvbrytM.Popup
+        AvbrytM_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub MerkMTSettM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MerkMTSettM.Click
+        GLBLong = 2
+    End Sub
+    Friend Sub MerkMTSettM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MerkMTSettM.Popup
+        MerkMTSettM_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub MerkOverM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MerkOverM.Click
+        GLBLong = 4
+    End Sub
+    Friend Sub MerkOverM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MerkOverM.Popup
+        MerkOverM_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub MerkUnderM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MerkUnderM.Click
+        GLBLong = 5
+    End Sub
+    Friend Sub MerkUnderM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MerkUnderM.Popup
+        MerkUnderM_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub Merk28M_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Merk28M.Click
+        GLBLong = 6
+    End Sub
+    Friend Sub Merk28M_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Merk28M.Popup
+        Merk28M_Click(eventSender, eventArgs)
+    End Sub
+
+    ' Planned print menu (cmdStart 2, jrVisning P): 1 the patient list (mPlanlagtJrUtskr), 2 the cost estimate.
+    Friend Sub KostnadsoverslagM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles KostnadsoverslagM.Click
+        GLBLong = 2
+    End Sub
+    Friend Sub KostnadsoverslagM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles KostnadsoverslagM.Popup
+        KostnadsoverslagM_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The row menu of DailyNoticePopup: 2 edits the text (frmEndreJrTxt), 14 resets the journal row, 24 changes the
+    ' treatment date/time (frmJrBehTid; offered for status U/STU); 1 (mSlett) stands in Journal.frm.3.vb.
+    Friend Sub mAEndreTekst_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreTekst.Click
+        GLBLong = 2
+    End Sub
+    Friend Sub mAEndreTekst_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreTekst.Popup
+        mAEndreTekst_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuAterforJournal_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAterforJournal.Click
+        GLBLong = 14
+    End Sub
+    Friend Sub mnuAterforJournal_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAterforJournal.Popup
+        mnuAterforJournal_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mAEndreBehTid_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBehTid.Click
+        GLBLong = 24
+    End Sub
+    Friend Sub mAEndreBehTid_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBehTid.Popup
+        mAEndreBehTid_Click(eventSender, eventArgs)
+    End Sub
+
+    ' Hidden row menu (Ctrl + right click, ShowRightClickMenu): 1 shows the row's IDs and amounts.
+    Friend Sub mnuShowJournalID_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowJournalID.Click
+        GLBLong = 1
+    End Sub
+    Friend Sub mnuShowJournalID_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowJournalID.Popup
+        mnuShowJournalID_Click(eventSender, eventArgs)
+    End Sub
+
+    ' No reader of these menus stands (their popups wait); the codes follow the menu order, which the standing
+    ' handlers keep: mStatus mIkkeInnkGrKap 1, mIkkeInnkIflPlan 2, mSluttet 6; mnuChangeDivision mPatientDiv 2;
+    ' mJrGridSpes mSlettSpes 1, mSpesFakt 2, mSpesUfakt 3.
+    Friend Sub mFerdig_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFerdig.Click
+        GLBLong = 3
+    End Sub
+    Friend Sub mFerdig_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFerdig.Popup
+        mFerdig_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mIkkeMøtt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mIkkeMøtt.Click
+        GLBLong = 4
+    End Sub
+    Friend Sub mIkkeMøtt_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mIkkeMøtt.Popup
+        mIkkeMøtt_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mNeiTakk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mNeiTakk.Click
+        GLBLong = 5
+    End Sub
+    Friend Sub mNeiTakk_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mNeiTakk.Popup
+        mNeiTakk_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mDød_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mDød.Click
+        GLBLong = 7
+    End Sub
+    Friend Sub mDød_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mDød.Popup
+        mDød_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mNormalDiv_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mNormalDiv.Click
+        GLBLong = 1
+    End Sub
+    Friend Sub mNormalDiv_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mNormalDiv.Popup
+        mNormalDiv_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mFKDiv_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFKDiv.Click
+        GLBLong = 3
+    End Sub
+    Friend Sub mFKDiv_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFKDiv.Popup
+        mFKDiv_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mIncrCompDiv_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mIncrCompDiv.Click
+        GLBLong = 4
+    End Sub
+    Friend Sub mIncrCompDiv_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mIncrCompDiv.Popup
+        mIncrCompDiv_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mAldre65_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAldre65.Click
+        GLBLong = 5
+    End Sub
+    Friend Sub mAldre65_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAldre65.Popup
+        mAldre65_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuSetTVRInclude_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetTVRInclude.Click
+        GLBLong = 4
+    End Sub
+    Friend Sub mnuSetTVRInclude_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetTVRInclude.Popup
+        mnuSetTVRInclude_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuSetTVRExclude_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetTVRExclude.Click
+        GLBLong = 5
+    End Sub
+    Friend Sub mnuSetTVRExclude_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetTVRExclude.Popup
+        mnuSetTVRExclude_Click(eventSender, eventArgs)
+    End Sub
+
+#End Region
+
+#Region "Menu choices that open what their names carry"
+    ' The cost estimate of the patient's planned rows.
+    Friend Sub mKostOverslag_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mKostOverslag.Click
+        ShowKostnadsoverslag()
+    End Sub
+    Friend Sub mKostOverslag_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mKostOverslag.Popup
+        mKostOverslag_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuExecuteOrder_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExecuteOrder.Click
+        ShowExecuteOrder()
+    End Sub
+
+    ' The export routines of JournalProcedures.vb.
+    Friend Sub mnuExportToFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExportToFile.Click
+        ExportToFile()
+    End Sub
+    Friend Sub mnuExportToFile_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExportToFile.Popup
+        mnuExportToFile_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuExportToFileSymfoni_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExportToFileSymfoni.Click
+        ExportToFileSymfoni()
+    End Sub
+    Friend Sub mnuExportToFileSymfoni_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExportToFileSymfoni.Popup
+        mnuExportToFileSymfoni_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuExportToFileSymfoniVastmanland_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExportToFileSymfoniVastmanland.Click
+        ExportToFileSymfoniVastmanland()
+    End Sub
+    Friend Sub mnuExportToFileSymfoniVastmanland_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExportToFileSymfoniVastmanland.Popup
+        mnuExportToFileSymfoniVastmanland_Click(eventSender, eventArgs)
+    End Sub
+
+    ' CTakt menu (right click on cmdStart 8): the program, the patient, a new case.
+    Friend Sub mnuOpenCTakt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenCTakt.Click
+        modCTakt.OpenCTakt()
+    End Sub
+    Friend Sub mnuOpenCTakt_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenCTakt.Popup
+        mnuOpenCTakt_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuOpenPatient_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenPatient.Click
+        modCTakt.OpenCTaktWithPatient(GLBPID)
+    End Sub
+    Friend Sub mnuOpenPatient_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenPatient.Popup
+        mnuOpenPatient_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuOpenNewCase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenNewCase.Click
+        modCTakt.OpenCTaktWithNewCase(GLBPID, pubWID, pubCID)
+    End Sub
+    Friend Sub mnuOpenNewCase_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenNewCase.Popup
+        mnuOpenNewCase_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The Swedish FK cash window (FKassen) and the subscription window (frmAbonn).
+    Friend Sub mnuFKassen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFKassen.Click
+        Dim f As New FKassen
+        f.ShowDialog(Me)
+    End Sub
+    Friend Sub mnuFKassen_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFKassen.Popup
+        mnuFKassen_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuAbonnement_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAbonnement.Click
+        Dim f As New frmAbonn
+        f.ShowDialog(Me)
+    End Sub
+    Friend Sub mnuAbonnement_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAbonnement.Popup
+        mnuAbonnement_Click(eventSender, eventArgs)
+    End Sub
+
+#End Region
+
+#Region "Buttons, panels and fields"
+
+    ' Findings and therapy buttons open their menus beside the button, as cmdDiag11 opens the caries menu.
+    Private Sub cmdFunn1_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdFunn1.MouseDown
+        mFunn.Show(cmdFunn1, New System.Drawing.Point(cmdFunn1.Width, 0))
+    End Sub
+
+    Private Sub cmdTerapi1_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdTerapi1.MouseDown
+        mTerapi.Show(cmdTerapi1, New System.Drawing.Point(cmdTerapi1.Width, 0))
+    End Sub
+
+    ' The image previews: the splitter buttons lay the pictures out side by side or one above the other (as
+    ' frmDxImageViewer's buttons do), Clear empties both previews.
+    Private Sub btnSplitterHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSplitterHor.Click
+        BitmapViewer1.ImageLayout = ctlDxPreview.Orientation.Horizontal
+        BitmapViewer2.ImageLayout = ctlDxPreview.Orientation.Horizontal
+    End Sub
+
+    Private Sub btnSplitterVer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSplitterVer.Click
+        BitmapViewer1.ImageLayout = ctlDxPreview.Orientation.Vertical
+        BitmapViewer2.ImageLayout = ctlDxPreview.Orientation.Vertical
+    End Sub
+
+    Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
+        BitmapViewer1.ClearImages()
+        BitmapViewer2.ClearImages()
+    End Sub
+
+    ' The orthodontic picture: a right click opens its menu.
+    Private Sub kjBilde_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles kjBilde.MouseDown
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            mnuJourKjOrtBilde.Show(kjBilde, e.Location)
+        End If
+    End Sub
+
+    ' The orthodontic box number: kept on entry (oldEskeNr), and a changed number is stored on the patient when the
+    ' field is left (Patient.UpdateBoxNumber; the orthodontic panel shows objPas.EskeNr).
+    Private Sub kjEskenr_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles kjEskenr.Enter
+        oldEskeNr = kjEskenr.Text
+    End Sub
+
+    Private Sub kjEskenr_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles kjEskenr.Leave
+        If kjEskenr.Text <> oldEskeNr Then
+            objPas.UpdateBoxNumber(kjEskenr.Text)
+            oldEskeNr = kjEskenr.Text
+        End If
+    End Sub
+
+    ' Show filters / show status: the two filter panels (PanelFilter1 for the chkVis1 boxes, PanelFilter2 for the chkVis2
+    ' boxes) and the tooth status chart are shown while their box is checked.
+    Private Sub chkVisFilters_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkVisFilters.Click
+        PanelFilter1.Visible = chkVisFilters.Checked
+        PanelFilter2.Visible = chkVisFilters.Checked
+    End Sub
+
+    Private Sub chkVisStatus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkVisStatus.Click
+        Status1.Visible = chkVisStatus.Checked
+    End Sub
+
+#End Region
+
+End Class
