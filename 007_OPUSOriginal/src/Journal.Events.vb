@@ -160,6 +160,36 @@ Partial Public Class Journal
         mnuSetTVRExclude_Click(eventSender, eventArgs)
     End Sub
 
+    ' The invoice prints of the row menu: every variant of the invoice print sets 9 and every variant of the specified
+    ' print 10, as the standing card-payment variants (mUtskriftKortbet*, mUtskriftSpesKortbet*) do.
+    Friend Sub mnuPrintRegular_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintRegular.Click
+        GLBLong = 9
+    End Sub
+    Friend Sub mnuPrintRegular_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintRegular.Popup
+        mnuPrintRegular_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintSSN_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintSSN.Click
+        GLBLong = 9
+    End Sub
+    Friend Sub mnuPrintSSN_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintSSN.Popup
+        mnuPrintSSN_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintSpecRegular_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintSpecRegular.Click
+        GLBLong = 10
+    End Sub
+    Friend Sub mnuPrintSpecRegular_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintSpecRegular.Popup
+        mnuPrintSpecRegular_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintSpecSSN_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintSpecSSN.Click
+        GLBLong = 10
+    End Sub
+    Friend Sub mnuPrintSpecSSN_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintSpecSSN.Popup
+        mnuPrintSpecSSN_Click(eventSender, eventArgs)
+    End Sub
+
 #End Region
 
 #Region "Menu choices that open what their names carry"
