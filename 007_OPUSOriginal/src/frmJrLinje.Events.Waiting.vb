@@ -43,7 +43,7 @@ Partial Public Class frmJrLinje
 
     Private Sub chkFrikort_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFrikort.CheckStateChanged
         If bStartup Then Exit Sub
-        If Me.chkFrikort.CheckState = System.Windows.Forms.CheckState.Unchecked And m_lNoRefTakst <> "" Then HentNoTrRef(m_lNoRefTakst)
+        If Me.chkFrikort.CheckState = System.Windows.Forms.CheckState.Unchecked And BNum(Me.lblRefTakstVerdi.Text) > 0 Then HentNoTrRef(Me.lblRefTakstVerdi.Text)
         PrisNoIgjen()
     End Sub
 
