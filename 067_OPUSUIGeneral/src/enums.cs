@@ -54,7 +54,11 @@ namespace OPUS.UI.General
 		// BetAvt's amount boxes: a number field (the Number rule).
 		NumberT = Number,
 		// The names 007's frm_Tekniker designer pieces pass; likewise General.
-		TextWithoutNumber = General, FTcur = General
+		TextWithoutNumber = General, FTcur = General,
+		// The names 007's setup and survey forms pass (frmTimepriser, CfgSkolekrets, frm_rptTekster, frmdeftrygd,
+		// frmPasientStat, frmUtskriftFakturor, frmOmsetn2, frmOpJour); likewise General.
+		NotSet = General, STRING_TYPE = General, Check = General, All = General, ftCharacter = General, NamedList = General,
+		NumericExLeadingZero = General
 	}
 
 	/// <summary>
@@ -173,6 +177,17 @@ namespace OPUS.UI.General
         // 018's health declaration prints the blank form (UI_Health) and the filled ones (PatientHealthHistory); stand nowhere: new.
         UI_Health,
         PatientHealthHistory,
+        // The print types 007's forms and modules pass (Norsk's claim forms, modFaktura, modKjOrt, RPTRegn, frmHenvList,
+        // frmTimepriser, frmOmsetn2, frmFritekstjournal ...); no value in the first commit and no seeded profile: new.
+        Preview,
+        Trygdeskjema,
+        Report,
+        ReVerReport,
+        Laser,
+        Printer,
+        List,
+        PrintLandscape,
+        Export_CurrentView,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview
 	}

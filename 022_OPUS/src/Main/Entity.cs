@@ -698,6 +698,12 @@ namespace OPUS.Main
         ExportInvoiceToExcel = 1408,
         InvoiceExternal = 1409,
         ViewDeletedOrInactiveObject = 1410,
+        // The entities 007's setup forms tie their buttons to or ask the rights of (Avtrykk, Notatblokk, frmOmsetn2,
+        // frmSelect); neither the first commit's seed nor 070 registers them: theirs are new.
+        FormOriginal = 1415,
+        PatientCardNotes = 1416,
+        Section = 1417,
+        Kommuner = 1418,
         ViewInvoices = 1411,
         ViewPastTreatment = 1412,
         Økonomi_Fakturering_Fakturaer_Rollbacks = 1413,

@@ -274,7 +274,11 @@ namespace OPUS.Main
         // University type under another name.
         SEAM_HIU = University,
         // 032's PatientUIBase sends Sectra messages only in the Norwegian DentalCare type; stands nowhere: new bit.
-        DentalCare = 131072
+        DentalCare = 131072,
+        // 007's frmPasientStat (Frontdesk: employee by the item's data) and frm_rptTekster (HMS: texts by pubCID) ask
+        // these minor types; no value in the first commit: new bits.
+        Frontdesk = 262144,
+        HMS = 524288
     }
 
     [Serializable]
@@ -461,7 +465,14 @@ namespace OPUS.Main
         // 032's frmPriceGroup asks Full: full control.
         Full = FullControl,
         // 032's frmEmailSettings asks AddEdit of its save button and boxes: adding and editing, the WRITE right.
-        AddEdit = WRITE
+        AddEdit = WRITE,
+        // 007's Avtrykk asks OpprettRediger (create/edit): the WRITE right; frmSelect's fetch button asks Browse: the
+        // right to read; frmOmsetn2 asks SystemSetup of its setup entity: the Admin right; frmPasientStat leaves its
+        // all-employees option without a right under Disabled (NotSet).
+        OpprettRediger = WRITE,
+        Browse = Read,
+        SystemSetup = Admin,
+        Disabled = NotSet
     }
 
     [Serializable]
