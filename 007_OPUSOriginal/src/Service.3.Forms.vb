@@ -1,17 +1,8 @@
 Option Explicit On
-' Left out: members moved unchanged out of Service.3.vb; they wait for the forms/reports frmTannlegevakt (issues 14, 15); members of left-out code PrintPatientInfo.
+' Left out: members moved unchanged out of Service.3.vb; they wait for members of left-out code (PrintPatientInfo); GetTannlegeVaktenForm (frmTannlegevakt builds) stands in Service.Screens.vb again.
 Imports OPUS.UI.General.PrintUI
 
 Partial Class Service
-    Function GetTannlegeVaktenForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTannlegeVaktenForm
-        Try
-            Return New frmTannlegevakt
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     Public Function GetHELFOLinkSettings() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetHELFOLinkSettings
         Try
             Return New OPUS.Helfo.frm_Settings

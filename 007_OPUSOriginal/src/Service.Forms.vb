@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Service.vb; they wait for the forms/reports Avtrykk, CfgSkolekrets, FKassen, Notatblokk, RPTRegn, Utestående, frmAbonn, frmAnnouncementSearch, frmCfgAccLink, frmCfgBehJr, frmDefTrygd, frmDigitalNorrador, frmFritekstjournal, frmHenvList, frmOmsetn, frmOmsetn2, frmOpJour, frmPasientStat, frmPaymentView, frmRptFDoctorCert2, frmRptTHD, frmSelect, frmSnomedToothHealthStatus, frmTVR, frmTannlanradex, frmTimepriser, frmUtskriftFakturor, frmVelgKrets, frm_BehGrupper, frm_rptTekster, rptTilbud (issues 14, 15); members of left-out code AdminAuditDB, CDR, Dimaxis, GetByAccountingID, GetCompensationSumTVR2008, LoadGlbXRayLinks, OKToOpenBalance, PrintReport, QueryAuditDB, RollBackTVR, SendMessage, SieXML, SkrivNoSamleregning, SkrivNoSamleregning08, SkrivNoSamleregning09, SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema, SkrivNoTrygdSkjema08, SkrivNoTrygdSkjema09, SkrivNoTrygdSoknadStonadBidrag, SkrivNoTrygdSoknadYrkesskade, StartBetaling, StartCustomLink, StartDGXL, StartDenTool ...; what stands nowhere: Balanse.
+' Left out: members moved unchanged out of Service.vb; they wait for the forms/reports and members named below (issues 14, 15). Avtrykk, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, frmTimepriser, frm_BehGrupper, frmPasientStat and frmTannlegevakt build now (their members stand in Service.Screens.vb). Still waiting: FKassen, Notatblokk, RPTRegn, Utestående, frmAbonn, frmAnnouncementSearch, frmCfgAccLink, frmDefTrygd, frmDigitalNorrador, frmFritekstjournal, frmHenvList, frmOmsetn, frmOmsetn2, frmOpJour, frmPaymentView, frmRptFDoctorCert2, frmRptTHD, frmSnomedToothHealthStatus, frmTannlanradex, frmUtskriftFakturor, frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frm_VelgDiagnose, rptTilbud; members of left-out code AdminAuditDB, CDR, Dimaxis, GetCompensationSumTVR2008, OKToOpenBalance, QueryAuditDB, RollBackTVR, SkrivNoSamleregning*, SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema*, SkrivNoTrygdSoknadYrkesskade, StartBetaling, StartFakturering, StartNorrador, StartPerio, StartPreRequest, SjekkPasient; what stands nowhere: Balanse.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
@@ -36,49 +36,6 @@ ErrorHandler:
         End Try
     End Sub
 
-    Function GetCfgTimepriser() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgTimepriser
-        Try
-            Return New frmTimepriser
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetCfgSkoleKretsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgSkoleKretsForm
-        Try
-            Return New CfgSkolekrets
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetCfgBehJrForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgBehJrForm
-        Try
-            Return New frmCfgBehJr
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' The range check runs before the Try, so a negative ID throws to the caller instead of going
-    ''' to VisErr.
-    ''' </summary>
-    Function GetReportTextsForm(Optional ByVal businessRID As Integer = 0) As Form Implements BusinessLogic.Interfaces.IClassicService.GetReportTextsForm
-        If businessRID < 0 Then
-            Throw New ArgumentOutOfRangeException("The license Id must be 0 or greater")
-        End If
-        Try
-            Return New frm_rptTekster(businessRID)
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     Function GetPrintoutLabelsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPrintoutLabelsForm
         Try
             Return New frm_RptJourLabel
@@ -86,27 +43,6 @@ ErrorHandler:
             VisErr(ex)
             Return Nothing
         End Try
-    End Function
-
-    Function OpenSchoolForm() As String Implements BusinessLogic.Interfaces.IClassicService.OpenSchoolForm
-        On Error GoTo ErrorHandler
-        Dim frmVelgKrets As New frmVelgKrets
-        frmVelgKrets.ShowDialog()
-        Return frmVelgKrets.strArray
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Function
-
-    Function OpenMunicipalityForm() As Integer Implements BusinessLogic.Interfaces.IClassicService.OpenMunicipalityForm
-        On Error GoTo ErrorHandler
-        Dim frmSelect As New frmSelect
-        frmSelect.Text = "Hent kommune"
-        frmSelect.ShowDialog()
-        Return frmSelect.SelectedID
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
     End Function
 
     ''' <summary>
@@ -181,37 +117,6 @@ ErrorHandler:
     Function GetFiDoctorCertificateForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetFiDoctorCertificateForm
         Try
             Return New frmRptFDoctorCert2
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetPatientLoyaltyForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientLoyaltyForm
-        Try
-            Return New frmPasientStat With {.Tag = "2", .IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
-
-    ''' <summary>
-    ''' Statistics and loyalty use the same form. Tag "1" or "2" selects which view it shows.
-    ''' </summary>
-    Function GetPatientStatisticsForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientStatisticsForm
-        Try
-            Return New frmPasientStat With {.Tag = "1", .IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetAvtrykkForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetAvtrykkForm
-        Try
-            Return New Avtrykk
         Catch ex As System.Exception
             VisErr(ex)
             Return Nothing
@@ -307,17 +212,6 @@ ErrorHandler:
                 f.Tag = "1"
             End If
             Return f
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
-
-    Function GetTreatmentGroupsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTreatmentGroupsForm
-
-        Try
-            Return New frm_BehGrupper
         Catch ex As System.Exception
             VisErr(ex)
             Return Nothing

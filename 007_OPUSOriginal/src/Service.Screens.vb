@@ -1,4 +1,4 @@
-' Members moved unchanged back out of the left-out Service.Forms.vb: the screens they open build now (InngGiro2, Reseptutskrift).
+' Members moved unchanged back out of the left-out Service.Forms.vb (and Service.3.Forms.vb): the screens they open build now (InngGiro2, Reseptutskrift; s5-frm7: frmTimepriser, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt).
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
@@ -32,4 +32,119 @@ Partial Class Service
         End Try
     End Function
 
+
+    Function GetCfgTimepriser() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgTimepriser
+        Try
+            Return New frmTimepriser
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    Function GetCfgSkoleKretsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgSkoleKretsForm
+        Try
+            Return New CfgSkolekrets
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    Function GetCfgBehJrForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgBehJrForm
+        Try
+            Return New frmCfgBehJr
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The range check runs before the Try, so a negative ID throws to the caller instead of going
+    ''' to VisErr.
+    ''' </summary>
+    Function GetReportTextsForm(Optional ByVal businessRID As Integer = 0) As Form Implements BusinessLogic.Interfaces.IClassicService.GetReportTextsForm
+        If businessRID < 0 Then
+            Throw New ArgumentOutOfRangeException("The license Id must be 0 or greater")
+        End If
+        Try
+            Return New frm_rptTekster(businessRID)
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    Function OpenSchoolForm() As String Implements BusinessLogic.Interfaces.IClassicService.OpenSchoolForm
+        On Error GoTo ErrorHandler
+        Dim frmVelgKrets As New frmVelgKrets
+        frmVelgKrets.ShowDialog()
+        Return frmVelgKrets.strArray
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+    End Function
+
+    Function OpenMunicipalityForm() As Integer Implements BusinessLogic.Interfaces.IClassicService.OpenMunicipalityForm
+        On Error GoTo ErrorHandler
+        Dim frmSelect As New frmSelect
+        frmSelect.Text = "Hent kommune"
+        frmSelect.ShowDialog()
+        Return frmSelect.SelectedID
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+    End Function
+
+    Function GetAvtrykkForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetAvtrykkForm
+        Try
+            Return New Avtrykk
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    Function GetTreatmentGroupsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTreatmentGroupsForm
+
+        Try
+            Return New frm_BehGrupper
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+
+    End Function
+
+    ''' <summary>
+    ''' Statistics and loyalty use the same form. Tag "1" or "2" selects which view it shows.
+    ''' </summary>
+    Function GetPatientStatisticsForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientStatisticsForm
+        Try
+            Return New frmPasientStat With {.Tag = "1", .IsStartedFromElderix = isStartedFromElderix}
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    Function GetPatientLoyaltyForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientLoyaltyForm
+        Try
+            Return New frmPasientStat With {.Tag = "2", .IsStartedFromElderix = isStartedFromElderix}
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+
+    End Function
+
+    Function GetTannlegeVaktenForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTannlegeVaktenForm
+        Try
+            Return New frmTannlegevakt
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

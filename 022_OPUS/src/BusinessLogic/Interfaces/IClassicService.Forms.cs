@@ -36,16 +36,12 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         bool OKToOpenBalance(short loadType);
-        System.Windows.Forms.Form GetTreatmentGroupsForm();
         System.Windows.Forms.Form GetChildDentalCareForm();
         System.Windows.Forms.Form GetNotepadForm();
         System.Windows.Forms.Form GetCustomerFreeTextRecord(bool v8Hybrid);
         System.Windows.Forms.Form GetListEpikrisForm();
         System.Windows.Forms.Form GetRptTHDForm();
         System.Windows.Forms.Form GetTHDataForm();
-        System.Windows.Forms.Form GetAvtrykkForm();
-        System.Windows.Forms.Form GetPatientStatisticsForm(bool isStartedFromElderix);
-        System.Windows.Forms.Form GetPatientLoyaltyForm(bool isStartedFromElderix);
         void PrintIA130008();
         void PrintIA050612();
         void PrintIA050620();
@@ -60,21 +56,14 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
         System.Windows.Forms.Form GetSESubscriptionForm();
-        int OpenMunicipalityForm();
-        string OpenSchoolForm();
         System.Windows.Forms.Form GetPrintoutLabelsForm();
-        System.Windows.Forms.Form GetReportTextsForm(int businessRID = 0);
-        System.Windows.Forms.Form GetCfgBehJrForm();
-        System.Windows.Forms.Form GetCfgSkoleKretsForm();
         void ExportDG();
-        System.Windows.Forms.Form GetCfgTimepriser();
         void OpenAuditAdminDB();
         void OpenQueryAdminDB();
         System.Windows.Forms.Form OpenAnnouncement(int startMode);
         System.Windows.Forms.Form OpenAnnouncementSearch();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
         System.Windows.Forms.Form GetGalbemexLinkAppRec();
-        System.Windows.Forms.Form GetTannlegeVaktenForm();
         System.Windows.Forms.Form GetHELFOLinkSettings();
     }
 }

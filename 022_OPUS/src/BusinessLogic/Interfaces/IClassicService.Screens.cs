@@ -16,5 +16,16 @@ namespace OPUS.BusinessLogic.Interfaces
         string GetCTaktPath();
         void PrintIA052210();
         bool StartDentiGroup(int handle);
+        System.Windows.Forms.Form GetCfgTimepriser();
+        System.Windows.Forms.Form GetCfgSkoleKretsForm();
+        System.Windows.Forms.Form GetCfgBehJrForm();
+        System.Windows.Forms.Form GetReportTextsForm(int businessRID = 0);
+        string OpenSchoolForm();
+        int OpenMunicipalityForm();
+        System.Windows.Forms.Form GetAvtrykkForm();
+        System.Windows.Forms.Form GetTreatmentGroupsForm();
+        System.Windows.Forms.Form GetPatientStatisticsForm(bool isStartedFromElderix);
+        System.Windows.Forms.Form GetPatientLoyaltyForm(bool isStartedFromElderix);
+        System.Windows.Forms.Form GetTannlegeVaktenForm();
     }
 }
