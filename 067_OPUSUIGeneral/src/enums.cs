@@ -58,7 +58,9 @@ namespace OPUS.UI.General
 		// The names 007's setup and survey forms pass (frmTimepriser, CfgSkolekrets, frm_rptTekster, frmdeftrygd,
 		// frmPasientStat, frmUtskriftFakturor, frmOmsetn2, frmOpJour); likewise General.
 		NotSet = General, STRING_TYPE = General, Check = General, All = General, ftCharacter = General, NamedList = General,
-		NumericExLeadingZero = General
+		NumericExLeadingZero = General,
+		// frmRptFDoctorCert2's designer; likewise General.
+		LongString = General
 	}
 
 	/// <summary>
@@ -188,6 +190,8 @@ namespace OPUS.UI.General
         List,
         PrintLandscape,
         Export_CurrentView,
+        // 007's modFinsk.PrintFDoctorCert2 (the Finnish doctor's certificate) prints with this type; new.
+        Journal,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview
 	}
