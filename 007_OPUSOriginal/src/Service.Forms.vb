@@ -114,15 +114,6 @@ ErrorHandler:
 
     End Function
 
-    Function GetFiDoctorCertificateForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetFiDoctorCertificateForm
-        Try
-            Return New frmRptFDoctorCert2
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     ''' <summary>
     ''' Needs a selected patient whose birth date is after Date.MinValue. Without a birth date the
     ''' user is warned and Nothing is returned.
@@ -344,15 +335,6 @@ ErrorHandler:
         Err.Description &= vbCrLf & "OPUS"
         Call Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
-
-    Function GetVelgDiagnoseForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetVelgDiagnoseForm
-        Try
-            Return New frm_VelgDiagnose
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
     Function GetPatientSurveyForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientSurveyForm
         Try

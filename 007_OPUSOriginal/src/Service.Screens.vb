@@ -147,4 +147,22 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+
+    Function GetVelgDiagnoseForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetVelgDiagnoseForm
+        Try
+            Return New frm_VelgDiagnose
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    Function GetFiDoctorCertificateForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetFiDoctorCertificateForm
+        Try
+            Return New frmRptFDoctorCert2
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

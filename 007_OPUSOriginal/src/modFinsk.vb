@@ -1675,4 +1675,20 @@ ErrHandler:
             Return New rptFiKelaSV127
         End If
     End Function
+
+    Sub PrintFDoctorCert2(ByVal lngID As Integer, ByRef bPrintInSwedish As Boolean)
+        Try
+            ' The Using block disposes the report after printing. Errors are shown and not passed
+            ' on.
+            Using FDoctorCertificateReport As rptFDoctorCertificate2 = New rptFDoctorCertificate2(bPrintInSwedish)
+                With FDoctorCertificateReport
+                    .Patient = objPas
+                    .ReportId = lngID
+                    PrintUI.PrintReport(FDoctorCertificateReport, PrintType.Journal)
+                End With
+            End Using
+        Catch ex As Exception
+            UserMessage.ShowError("modFinsk.bas: PrintFDoctorCert2 encountered an error. The following error occured:" & ex.Message.ToString)
+        End Try
+    End Sub
 End Module

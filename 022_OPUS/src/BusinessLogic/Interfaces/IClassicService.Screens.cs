@@ -27,5 +27,7 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetPatientStatisticsForm(bool isStartedFromElderix);
         System.Windows.Forms.Form GetPatientLoyaltyForm(bool isStartedFromElderix);
         System.Windows.Forms.Form GetTannlegeVaktenForm();
+        System.Windows.Forms.Form GetVelgDiagnoseForm();
+        System.Windows.Forms.Form GetFiDoctorCertificateForm();
     }
 }
