@@ -27,6 +27,28 @@ namespace OPUS.Rome.Service
 			set {this._dataTable.Rows[iRow][iCol] = value;} 
         }
 
+		// 007's RPTRegn reads and writes the cells as ItemArray(row, col): the cells above under that name.
+		public ItemArrayCells ItemArray
+		{
+			get {return new ItemArrayCells(this);}
+		}
+
+		public class ItemArrayCells
+		{
+			private readonly OPUSXarrayDB _array;
+
+			public ItemArrayCells(OPUSXarrayDB array)
+			{
+				_array = array;
+			}
+
+			public object this[int iRow, int iCol]
+			{
+				get {return _array[iRow, iCol];}
+				set {_array[iRow, iCol] = value;}
+			}
+		}
+
 		public DataColumn DataColumn(int iCol)
 		{
 			return this._dataTable.Columns[iCol];
