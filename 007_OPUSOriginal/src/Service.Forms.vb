@@ -336,15 +336,6 @@ ErrorHandler:
         Call Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
-    Function GetPatientSurveyForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientSurveyForm
-        Try
-            Return New RPTRegn
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     ''' <summary>
     ''' Same form as GetOutstandingSurvey, switched into another view by the
     ''' ShowClaimFK_FK65Plus_Patient flag.

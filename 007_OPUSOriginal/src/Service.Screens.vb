@@ -165,4 +165,13 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+
+    Function GetPatientSurveyForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPatientSurveyForm
+        Try
+            Return New RPTRegn
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

@@ -29,5 +29,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetTannlegeVaktenForm();
         System.Windows.Forms.Form GetVelgDiagnoseForm();
         System.Windows.Forms.Form GetFiDoctorCertificateForm();
+        System.Windows.Forms.Form GetPatientSurveyForm();
     }
 }
