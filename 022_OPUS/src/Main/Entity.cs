@@ -704,6 +704,9 @@ namespace OPUS.Main
         PatientCardNotes = 1416,
         Section = 1417,
         Kommuner = 1418,
+        // 007's journal options window (frmOpJour) ties its OK button and its new-graphics box to these; new.
+        EW12101Alternativerjournal = 1419,
+        EW12102Nygrafikk = 1420,
         ViewInvoices = 1411,
         ViewPastTreatment = 1412,
         Økonomi_Fakturering_Fakturaer_Rollbacks = 1413,

@@ -472,7 +472,11 @@ namespace OPUS.Main
         OpprettRediger = WRITE,
         Browse = Read,
         SystemSetup = Admin,
-        Disabled = NotSet
+        Disabled = NotSet,
+        // 007's frmOpJour asks Apply of its OK button and ChkNewGraphics of its new-graphics box: changing the
+        // options, the right to modify (every bit of the short is taken).
+        Apply = Modify,
+        ChkNewGraphics = Modify
     }
 
     [Serializable]

@@ -406,8 +406,31 @@ namespace OPUS.Main
         DefaultPdf = 77,
         ShowNoRecallAlert = 78,
         // 007's FKassen keeps its 'print the claim' check box in this record setting; the first commit gives it no value: new.
-        rsFKUtskrift = 901
-
+        rsFKUtskrift = 901,
+        // 007's journal options window (frmOpJour) reads and writes these record settings under longer names: the same
+        // settings of group 5000 (its check boxes chkAuto0..3, chkSpesialist ... are named after them). Its 8-surface
+        // molar box (ExtraSurfaces) is taken to be the group's only molar-surface setting, SimpleMolars (code 21).
+        ConsideredUnexaminedUnregisteredAuto = Auto0,
+        ConsideredUnexaminedNotRegisteredAuto = Auto1,
+        ConsideredUnexaminedEntirelyAuto = Auto2,
+        ConsideredUnexaminedRegisteredAuto = Auto3,
+        PreferSpesialst = SpesialistModus,
+        PreferGradKaries = GradertKariesModus,
+        AutoHygiene = AutomatiskHygiene,
+        EasyTraumeType = Traume,
+        UseICD10Diagnoses = ICD10Diag,
+        WarningDiagnoseMissing = AlertDiagnose,
+        WarningHealthMissing = AlertHelse,
+        WarningRevisionNotUpdated = AlertRev,
+        NotAllowPassThroughInvalidAction = NotAllowsPassThrough,
+        WarningActivePatientProvider = AlertActiveProvider,
+        NewGraphics = UseNewGraphics,
+        ExtraSurfaces = SimpleMolars,
+        Perio = ShowPerio,
+        CreateToothAutomatically = CreateTooths,
+        SoskenModeration = SoskenModerasjon,
+        XrayWarning = AlertXray,
+        XrayWeeks = AlertXrayNumberOfWeeks
     }
 
     /// <summary>
