@@ -281,17 +281,6 @@ ErrorHandler:
         End Try
     End Function
 
-    Function GetOpenCfgJrWksForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetOpenCfgJrWksForm
-        Try
-
-            Return New frmOpJour
-
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     Function GetCfgDigitalNorradorForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgDigitalNorradorForm
         Try
             Return New frmDigitalNorrador

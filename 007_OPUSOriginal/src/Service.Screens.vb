@@ -174,4 +174,15 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+
+    Function GetOpenCfgJrWksForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetOpenCfgJrWksForm
+        Try
+
+            Return New frmOpJour
+
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

@@ -28,7 +28,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenImagingSoftware(int handle, bool v8Hybrid, int idx);
         void ChangePatientImagingSoftware(int handle, bool v8Hybrid, int idx);
         void CloseImagingSoftware(int handle, bool v8Hybrid, int idx);
-        System.Windows.Forms.Form GetOpenCfgJrWksForm();
         System.Windows.Forms.Form GetCfgTrRefForm();
         System.Windows.Forms.Form GetDentalRecordStatForm(bool isStartedFromElderix = false);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);

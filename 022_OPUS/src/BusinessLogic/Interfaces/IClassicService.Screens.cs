@@ -30,5 +30,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetVelgDiagnoseForm();
         System.Windows.Forms.Form GetFiDoctorCertificateForm();
         System.Windows.Forms.Form GetPatientSurveyForm();
+        System.Windows.Forms.Form GetOpenCfgJrWksForm();
     }
 }
