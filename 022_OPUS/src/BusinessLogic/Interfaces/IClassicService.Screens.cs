@@ -1,6 +1,8 @@
 // The IClassicService members whose implementations in 007's Service open screens that build now (moved out of
 // IClassicService.Forms.cs as their forms came in: the payment screen InngGiro2 and the prescription form Reseptutskrift;
-// the others after a re-check of 007's left-out Service pieces, s4-sweep7).
+// the others after a re-check of 007's left-out Service pieces, s4-sweep7; s5-frm7: the setup and survey forms frmTimepriser,
+// CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt,
+// frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose).
 namespace OPUS.BusinessLogic.Interfaces
 {
     public partial interface IClassicService
