@@ -280,7 +280,11 @@ namespace OPUS.Main
         // 032's PatientUIBase sends Sectra messages only in the Norwegian DentalCare type; stands nowhere: new bit.
         DentalCare = 131072,
         // 007's rptTilbud prints the company's own report texts in this minor type (with language 0); stands nowhere: new bit.
-        TannlegeOPUS = 262144
+        TannlegeOPUS = 262144,
+        // 007's frmPasientStat (Frontdesk: employee by the item's data) and frm_rptTekster (HMS: texts by pubCID) ask
+        // these minor types; no value in the first commit: new bits.
+        Frontdesk = 524288,
+        HMS = 1048576
     }
 
     [Serializable]
@@ -474,7 +478,18 @@ namespace OPUS.Main
         // 032's frmPriceGroup asks Full: full control.
         Full = FullControl,
         // 032's frmEmailSettings asks AddEdit of its save button and boxes: adding and editing, the WRITE right.
-        AddEdit = WRITE
+        AddEdit = WRITE,
+        // 007's Avtrykk asks OpprettRediger (create/edit): the WRITE right; frmSelect's fetch button asks Browse: the
+        // right to read; frmOmsetn2 asks SystemSetup of its setup entity: the Admin right; frmPasientStat leaves its
+        // all-employees option without a right under Disabled (NotSet).
+        OpprettRediger = WRITE,
+        Browse = Read,
+        SystemSetup = Admin,
+        Disabled = NotSet,
+        // 007's frmOpJour asks Apply of its OK button and ChkNewGraphics of its new-graphics box: changing the
+        // options, the right to modify (every bit of the short is taken).
+        Apply = Modify,
+        ChkNewGraphics = Modify
     }
 
     [Serializable]

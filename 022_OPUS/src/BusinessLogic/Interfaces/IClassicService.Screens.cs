@@ -1,6 +1,8 @@
 // The IClassicService members whose implementations in 007's Service open screens that build now (moved out of
 // IClassicService.Forms.cs as their forms came in: the payment screen InngGiro2 and the prescription form Reseptutskrift;
-// the others after a re-check of 007's left-out Service pieces, s4-sweep7).
+// the others after a re-check of 007's left-out Service pieces, s4-sweep7; s5-frm7: the setup and survey forms frmTimepriser,
+// CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt,
+// frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose).
 namespace OPUS.BusinessLogic.Interfaces
 {
     public partial interface IClassicService
@@ -16,5 +18,20 @@ namespace OPUS.BusinessLogic.Interfaces
         string GetCTaktPath();
         void PrintIA052210();
         bool StartDentiGroup(int handle);
+        System.Windows.Forms.Form GetCfgTimepriser();
+        System.Windows.Forms.Form GetCfgSkoleKretsForm();
+        System.Windows.Forms.Form GetCfgBehJrForm();
+        System.Windows.Forms.Form GetReportTextsForm(int businessRID = 0);
+        string OpenSchoolForm();
+        int OpenMunicipalityForm();
+        System.Windows.Forms.Form GetAvtrykkForm();
+        System.Windows.Forms.Form GetTreatmentGroupsForm();
+        System.Windows.Forms.Form GetPatientStatisticsForm(bool isStartedFromElderix);
+        System.Windows.Forms.Form GetPatientLoyaltyForm(bool isStartedFromElderix);
+        System.Windows.Forms.Form GetTannlegeVaktenForm();
+        System.Windows.Forms.Form GetVelgDiagnoseForm();
+        System.Windows.Forms.Form GetFiDoctorCertificateForm();
+        System.Windows.Forms.Form GetPatientSurveyForm();
+        System.Windows.Forms.Form GetOpenCfgJrWksForm();
     }
 }
