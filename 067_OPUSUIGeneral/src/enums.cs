@@ -183,7 +183,6 @@ namespace OPUS.UI.General
         // frmTimepriser, frmOmsetn2, frmFritekstjournal ...); no value in the first commit and no seeded profile: new.
         Preview,
         Trygdeskjema,
-        Report,
         ReVerReport,
         Laser,
         Printer,
