@@ -7,5 +7,8 @@ namespace Microsoft.Web.Services3
 {
     public class WebServicesClientProtocol : SoapHttpClientProtocol
     {
+        // WSE's switch for MTOM-encoded messages; the plain SOAP calls here are never MTOM-encoded,
+        // so the switch is only kept for the callers that set it.
+        public bool RequireMtom { get; set; }
     }
 }

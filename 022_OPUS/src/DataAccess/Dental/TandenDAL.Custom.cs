@@ -43,7 +43,7 @@ namespace OPUS.DataAccess.Dental
             this.CmdType = CommandType.Text;
             // Continue is passed for both behaviours, so this save opens and finishes its own work
             // with no caller transaction involved.
-            this.SaveData(updatedDataSet, UpdateBehavior.Continue, UpdateBehavior.Continue, Create.None);
+            this.SaveData(updatedDataSet, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None);
 
             return updatedDataSet;
 
@@ -83,7 +83,7 @@ namespace OPUS.DataAccess.Dental
             DeleteString = "DELETE SePreDefDentalContractDiagnosis WHERE SePreDefDentalContractDiagnosisID = @SePreDefDentalContractDiagnosisID";
             this.SourceTable = "SePreDefDentalContractDiagnosis";
             this.CmdType = CommandType.Text;
-            this.SaveData(updatedDataSet, UpdateBehavior.Continue, UpdateBehavior.Continue, Create.None);
+            this.SaveData(updatedDataSet, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None);
 
             return updatedDataSet;
 
@@ -180,7 +180,7 @@ namespace OPUS.DataAccess.Dental
             this.CmdType = CommandType.Text;
             // Both saves share the caller's connection and transaction, so the message row and its
             // treatment lines are committed or rolled back together by the caller, not here.
-            this.SaveData(ref sqlConn, ref sqlTransaction, dsToSave, UpdateBehavior.ContinueTransaction, UpdateBehavior.ContinueTransaction, Create.None);
+            this.SaveData(ref sqlConn, ref sqlTransaction, dsToSave, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None);
 
             // The parameter sets are rebuilt for the treatment table, which reuses the same fields
             // on this object for the second save.
@@ -255,7 +255,7 @@ namespace OPUS.DataAccess.Dental
             // This second save runs on the same DataSet and transaction right after the message
             // save, so new message rows already hold the identity read back from the database
             // before any treatment rows are written.
-            this.SaveData(ref sqlConn, ref sqlTransaction, dsToSave, UpdateBehavior.ContinueTransaction, UpdateBehavior.ContinueTransaction, Create.None);
+            this.SaveData(ref sqlConn, ref sqlTransaction, dsToSave, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None);
 
             return dsToSave;
         }

@@ -1,0 +1,564 @@
+// Schema classes of the FK Tanden TandenV3 messages that the client and its callers use and that were not in the
+// first commit: those that stand in another Tanden version's files are written as there (named on each);
+// the others are written from their callers, holding only the members these read or set.
+namespace OPUS.DataAccess.Dental.TandenV3 {
+    using System.Xml.Serialization;
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class CheckPatientRequest3Type : RequestType {
+    }
+
+    // written as CheckPatientRequestType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV2/TandenService.cs) has it
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class CheckPatientRequestType : RequestType {
+        
+        private string itemField;
+        
+        private ItemChoiceType itemElementNameField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.itemField;
+            }
+            set {
+                this.itemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType ItemElementName {
+            get {
+                return this.itemElementNameField;
+            }
+            set {
+                this.itemElementNameField = value;
+            }
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class CheckPatientResponse2Type : CheckPatientResponseBaseType {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public abstract partial class CheckPatientResponseBaseType : ResponseType {
+    }
+
+    // written as ClaimItemStatusType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV5/SHS-tanden-v23.5.5.cs) has it
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.6.1055.0")]
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum ClaimItemStatusType {
+        
+        /// <remarks/>
+        A,
+        
+        /// <remarks/>
+        S,
+        
+        /// <remarks/>
+        R,
+        
+        /// <remarks/>
+        N,
+        
+        /// <remarks/>
+        D,
+    }
+
+    // written as ClaimStatusType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV5/SHS-tanden-v23.5.5.cs) has it
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.6.1055.0")]
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum ClaimStatusType {
+        
+        /// <remarks/>
+        A,
+        
+        /// <remarks/>
+        M,
+        
+        /// <remarks/>
+        P,
+        
+        /// <remarks/>
+        D,
+    }
+
+    // written as CommentaryType (DataAccess/Dental/TandenV8/TandenV8.designer.cs) has it
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.8.3928.0")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class CommentaryType {
+        
+        private string codeField;
+        
+        private string commentaryField;
+        
+        private string idField;
+        
+        /// <remarks/>
+        public string code {
+            get {
+                return this.codeField;
+            }
+            set {
+                this.codeField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string commentary {
+            get {
+                return this.commentaryField;
+            }
+            set {
+                this.commentaryField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute(DataType="positiveInteger")]
+        public string id {
+            get {
+                return this.idField;
+            }
+            set {
+                this.idField = value;
+            }
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ErrorResponseType : ResponseType {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class FullClaimRequest3Type : RequestType {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class FullClaimRequestType : RequestType {
+    }
+
+    // written as Gender (DataAccess/Dental/TandenV5/dentalWEbServices.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum Gender {
+        
+        K,
+        
+        X,
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class GetMessageRequestType : RequestType {
+    }
+
+    // the element names of the Item choice that uses it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType10 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the element names of the Item choice that uses it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType7 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the element names of the Item choice that uses it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType8 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the element names of the Item choice that uses it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType9 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // written as PAClaimItemStatusType (DataAccess/Dental/TandenV5/dentalWEbServices.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum PAClaimItemStatusType {
+        
+        A,
+        
+        S,
+        
+        R,
+        
+        N,
+        
+        D,
+        
+        O,
+    }
+
+    // written as PASTBStatusType (DataAccess/Dental/TandenV5/dentalWEbServices.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum PASTBStatusType {
+        
+        A,
+        
+        D,
+        
+        M,
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PreAssessmentClaimRequest2Type : RequestType {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PreAssessmentClaimRequest3Type : RequestType {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PreAssessmentSTBRequest3Type : RequestType {
+    }
+
+    // written as QueueEmptyResponseType (DataAccess/Dental/TandenV4/API_V4_Model.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class QueueEmptyResponseType : AsyncResponseContentType {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ReceiptType : ResponseType {
+    }
+
+    // written as RegisterPatientRequestType (DataAccess/Dental/Forsakringskassan.Tandvardsstod.cs) has it
+    [System.Serializable]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.42")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class RegisterPatientRequestType : RequestType {
+        
+        private string foreignidentitynumberField;
+        
+        private string countryField;
+        
+        private string surnameField;
+        
+        private string nameField;
+        
+        private System.DateTime birthdateField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number")]
+        public string foreignidentitynumber {
+            get {
+                return this.foreignidentitynumberField;
+            }
+            set {
+                this.foreignidentitynumberField = value;
+            }
+        }
+        
+        public string country {
+            get {
+                return this.countryField;
+            }
+            set {
+                this.countryField = value;
+            }
+        }
+        
+        public string surname {
+            get {
+                return this.surnameField;
+            }
+            set {
+                this.surnameField = value;
+            }
+        }
+        
+        public string name {
+            get {
+                return this.nameField;
+            }
+            set {
+                this.nameField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("birth-date", DataType="date")]
+        public System.DateTime birthdate {
+            get {
+                return this.birthdateField;
+            }
+            set {
+                this.birthdateField = value;
+            }
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class RegisterPatientResponseType : ResponseType {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ReimbursementType {
+
+        
+        private string itemidField;
+        
+        private string reimbursementcommentField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("reimbursement-comment")]
+        public string reimbursementcomment {
+            get {
+                return this.reimbursementcommentField;
+            }
+            set {
+                this.reimbursementcommentField = value;
+            }
+        }
+        
+    }
+
+    // written as ReverseClaimStatusType (DataAccess/Dental/TandenV5/dentalWEbServices.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum ReverseClaimStatusType {
+        
+        A,
+        
+        M,
+        
+        D,
+    }
+
+    // written as RfrStatus (DataAccess/Dental/TandenV5/dentalWEbServices.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum RfrStatus {
+        
+        A,
+        
+        D,
+        
+        M,
+    }
+
+    // written as SendAttachmentResponse2Type (DataAccess/Dental/TandenV4/API_V4_Model.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class SendAttachmentResponse2Type : AsyncResponseContentType {
+        
+        // written from GetMessageResponseType's conversion into TandenV4 (response.cs): the message holds only its request id
+        public static explicit operator OPUS.DataAccess.Dental.TandenV4.SendAttachmentResponse2Type(SendAttachmentResponse2Type msg)
+        {
+            return new OPUS.DataAccess.Dental.TandenV4.SendAttachmentResponse2Type()
+            {
+                requestid = msg.requestid,
+            };
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class StatisticalVisitRequest3TypeTreatment {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class SubscriptionPayment2Type {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class TestConnectivityResponseType : ResponseType {
+    }
+
+    // written as TestRoundTripRequestType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV5/TandenMessage-1.8.xsd.cs) has it
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.6.1055.0")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    [System.Xml.Serialization.XmlRootAttribute("FK.TV.TestRoundTripRequest", Namespace="http://fk.se/SHS/xsd/tanden", IsNullable=false)]
+    public partial class TestRoundTripRequestType : RequestType {
+        
+        private string clinicidField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+    }
+
+    // written as TestRoundTripResponseType (DataAccess/Dental/TandenV4/API_V4_Model.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class TestRoundTripResponseType : AsyncResponseContentType {
+        
+        // written from GetMessageResponseType's conversion into TandenV4 (response.cs): the message holds only its request id
+        public static explicit operator OPUS.DataAccess.Dental.TandenV4.TestRoundTripResponseType(TestRoundTripResponseType msg)
+        {
+            return new OPUS.DataAccess.Dental.TandenV4.TestRoundTripResponseType()
+            {
+                requestid = msg.requestid,
+            };
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class TreatmentCombination2Type {
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class TreatmentCombinationType {
+    }
+
+    // written as ValidateClaimItemStatusType (DataAccess/Dental/TandenV5/dentalWEbServices.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum ValidateClaimItemStatusType {
+        
+        S,
+        
+        R,
+        
+        N,
+        
+        D,
+    }
+
+    // written as ValidateClaimStatusType (DataAccess/Dental/TandenV5/dentalWEbServices.cs) has it
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum ValidateClaimStatusType {
+        
+        A,
+        
+        D,
+    }
+
+    // written as base64Binary (Rallavik/DataAccess/Dental/TandenV6/base64Binary.cs) has it
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.w3.org/2005/05/xmlmime")]
+    public partial class base64Binary {
+        
+        private string contentTypeField;
+        
+        private byte[] valueField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute(Form=System.Xml.Schema.XmlSchemaForm.Qualified)]
+        public string contentType {
+            get {
+                return this.contentTypeField;
+            }
+            set {
+                this.contentTypeField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlTextAttribute(DataType="base64Binary")]
+        public byte[] Value {
+            get {
+                return this.valueField;
+            }
+            set {
+                this.valueField = value;
+            }
+        }
+    }
+
+    // the element names of the Item choice that uses it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+}
