@@ -6,6 +6,8 @@ using System.Net;
 using System.Web.Services.Protocols;
 namespace OPUS.DataAccess.Dental
 {
+    using General = global::OPUS.General; // General.* here means OPUS.General, not OPUS.DataAccess.General
+    using Main = global::OPUS.Main; // Main.* here means OPUS.Main, not OPUS.DataAccess.Main
     public partial class TandenFacade : Base
     {
         /// <summary>

@@ -1,4 +1,5 @@
 using System;
+using DSSeTVR2008 = OPUS.BusinessLogic.Migrated.OPUS.Data.Dental.DSSeTVR2008;
 using log4net;
 using System.Text;
 using System.Text.RegularExpressions;

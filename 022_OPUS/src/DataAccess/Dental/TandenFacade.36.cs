@@ -241,19 +241,19 @@ namespace OPUS.DataAccess.Dental
                             // These checks are independent. A reply type that is not listed leaves
                             // ResponseType at the column's default.
                             if (response.Item.GetType() == typeof(ClaimResponseType) || response.Item.GetType() == typeof(SubmitClaimResponse2Type))
-                                responseRow["ResponseType"] = (short)FKResoponseType.Claim_Response; ;
+                                responseRow["ResponseType"] = (short)FKResoponseType.Claim; ;
                             if (response.Item.GetType() == typeof(PreAssessmentClaimResponseType) || response.Item.GetType() == typeof(PreAssessmentClaimResponse2Type))
-                                responseRow["ResponseType"] = (short)FKResoponseType.Assess_Claim_Response; ;
+                                responseRow["ResponseType"] = (short)FKResoponseType.PreAssessment; ;
                             if (response.Item.GetType() == typeof(SubscriptionDentalCareNotificationResponseType))
-                                responseRow["ResponseType"] = (short)FKResoponseType.Subscription_Response; ;
+                                responseRow["ResponseType"] = (short)FKResoponseType.Subscription; ;
                             if (response.Item.GetType() == typeof(PaymentSpecificationResponseType) || response.Item.GetType() == typeof(PaymentSpecificationResponse2Type))
-                                responseRow["ResponseType"] = (short)FKResoponseType.Payment_ListResponse; ;
+                                responseRow["ResponseType"] = (short)FKResoponseType.Payment; ;
                             if (response.Item.GetType() == typeof(ErrorMessageType))
-                                responseRow["ResponseType"] = (short)FKResoponseType.Error_MessageResponse; ;
+                                responseRow["ResponseType"] = (short)FKResoponseType.Error; ;
                             if (response.Item.GetType() == typeof(TestRoundTripResponseType))
-                                responseRow["ResponseType"] = (short)FKResoponseType.TestRoundTrip_Response; ;
+                                responseRow["ResponseType"] = (short)FKResoponseType.TestRoundTrip; ;
                             if (response.Item.GetType() == typeof(ReverseClaimResponseType))
-                                responseRow["ResponseType"] = (short)FKResoponseType.ReverseClaimResponse; ;
+                                responseRow["ResponseType"] = (short)FKResoponseType.ReverseClaim; ;
                             if (response.Item.GetType() == typeof(SendAttachmentResponse2Type))
                                 responseRow["ResponseType"] = (short)FKResoponseType.SendAttachmentResponse; ;
 
@@ -410,23 +410,23 @@ namespace OPUS.DataAccess.Dental
 
                         if (response.Item.GetType() == typeof(ClaimResponseType) || response.Item.GetType() == typeof(SubmitClaimResponse2Type))
                         {
-                            responseRow["ResponseType"] = (short)FKResoponseType.Claim_Response;
+                            responseRow["ResponseType"] = (short)FKResoponseType.Claim;
                             // Only claim replies are classified. Every other reply type leaves the
                             // result at OK.
                             returnResult = this.GetSubmitClaimResponseType(response);
                         }
                         if (response.Item.GetType() == typeof(PreAssessmentClaimResponseType) || response.Item.GetType() == typeof(PreAssessmentClaimResponse2Type))
-                            responseRow["ResponseType"] = (short)FKResoponseType.Assess_Claim_Response; 
+                            responseRow["ResponseType"] = (short)FKResoponseType.PreAssessment; 
                         if (response.Item.GetType() == typeof(SubscriptionDentalCareNotificationResponseType))
-                            responseRow["ResponseType"] = (short)FKResoponseType.Subscription_Response; 
+                            responseRow["ResponseType"] = (short)FKResoponseType.Subscription; 
                         if (response.Item.GetType() == typeof(PaymentSpecificationResponseType) || response.Item.GetType() == typeof(PaymentSpecificationResponse2Type))
-                            responseRow["ResponseType"] = (short)FKResoponseType.Payment_ListResponse; 
+                            responseRow["ResponseType"] = (short)FKResoponseType.Payment; 
                         if (response.Item.GetType() == typeof(ErrorMessageType))
-                            responseRow["ResponseType"] = (short)FKResoponseType.Error_MessageResponse; 
+                            responseRow["ResponseType"] = (short)FKResoponseType.Error; 
                         if (response.Item.GetType() == typeof(TestRoundTripResponseType))
-                            responseRow["ResponseType"] = (short)FKResoponseType.TestRoundTrip_Response; 
+                            responseRow["ResponseType"] = (short)FKResoponseType.TestRoundTrip; 
                         if (response.Item.GetType() == typeof(ReverseClaimResponseType))
-                            responseRow["ResponseType"] = (short)FKResoponseType.ReverseClaimResponse;
+                            responseRow["ResponseType"] = (short)FKResoponseType.ReverseClaim;
                         if (response.Item.GetType() == typeof(SendAttachmentResponse2Type))
                             responseRow["ResponseType"] = (short)FKResoponseType.SendAttachmentResponse; 
 

@@ -1,4 +1,5 @@
 using System;
+using DSSeTVR2008 = OPUS.BusinessLogic.Migrated.OPUS.Data.Dental.DSSeTVR2008;
 using System.Data;
 using System.Data.SqlClient;
 using System.Web.Services.Protocols;
@@ -32,7 +33,7 @@ namespace OPUS.DataAccess.Dental
         public virtual DataSet TandenCheckPatient_V3(string strUserSSN, int businessID, int patientActorID, string patientIdentity, ItemChoiceType1 identityType, string orgNo, bool override24)
         {
             #region Private Variables
-            DSSeTVR2008 ds = new OPUS.Data.Dental.DSSeTVR2008();
+            DSSeTVR2008 ds = new DSSeTVR2008();
             TandenService service = null;
             CheckPatientRequest3Type reqBody = null;
             CheckPatientResponse3Type claimResponse = null;
@@ -604,7 +605,7 @@ namespace OPUS.DataAccess.Dental
                         // Commentary values are read into locals and not stored anywhere.
                         for (int x = 0; x < returnValue.commentary.Length; x++)
                         {
-                            int id = returnValue.commentary[x].id;
+                            string id = returnValue.commentary[x].id;
                             string code = returnValue.commentary[x].code;
                             string commentary = returnValue.commentary[x].commentary;
                         }

@@ -30,7 +30,7 @@ namespace OPUS.DataAccess.Dental
 
             // Restricting to the FK creation type keeps contracts from other creation types out of
             // both the contract and diagnosis result sets.
-            int creationTypeEnumValue = (int)Opus.Core.DentalCareContract.CreationTypes.FK;
+            int creationTypeEnumValue = (int)OPUS.Main.DentalCareContractCreationType.FK;
 
             SB.Append("SELECT * FROM SeFKPatientActor WHERE PatientActorID = @ActorID \n");
             SB.Append("SELECT * FROM SeDentalcareContract WHERE PatientActor_ID = @ActorID AND CreationType = " + creationTypeEnumValue.ToString() + " \n");
@@ -71,8 +71,8 @@ namespace OPUS.DataAccess.Dental
 
             tableMapArray = new ArrayList();
 
-            int creationTypeEnumValue = (int)Opus.Core.DentalCareContract.CreationTypes.FK;
-            int creationTypeManually = (int)Opus.Core.DentalCareContract.CreationTypes.MANUALLY;
+            int creationTypeEnumValue = (int)OPUS.Main.DentalCareContractCreationType.FK;
+            int creationTypeManually = (int)OPUS.Main.DentalCareContractCreationType.MANUALLY;
             // Builds the IN list from the two enum values, as integers, for example "1, 2" if FK
             // were 1 and MANUALLY were 2.
             string queryCreationTypes = creationTypeEnumValue.ToString() + ", " + creationTypeManually.ToString();
@@ -115,7 +115,7 @@ namespace OPUS.DataAccess.Dental
 
             tableMapArray = new ArrayList();
 
-            int creationType = (int)Opus.Core.DentalCareContract.CreationTypes.MANUALLY;
+            int creationType = (int)OPUS.Main.DentalCareContractCreationType.MANUALLY;
 
             SB.Append("SELECT SeDentalCareContractMessageID, SeDentalCareContract_ID, SeDentalCareContract.*, MainActor.FirstName, MainActor.LastName, MainActor.DisplayedPersonalNo,SeDentalCareContractMessage.RequestID,SeDentalCareContractMessage.CreatedDate, SeDentalCareContractMessage.SubmitDate, ");
             SB.Append("SeDentalCareContractMessage.ReceivedStatus,SeDentalCareContractMessage.ReceivedDate, SeDentalCareContractMessage.ResponseMessage, SeDentalCareContractMessage.ATBDemand, SeDentalCareContractMessage.ATBDemandAmount, SeDentalCareContractMessage.ATBResponse,SeDentalCareContractMessage.TeethCount,SeDentalCareContractMessage.UntreatedTeethCount,MainContractMessage,Treated ");
@@ -156,7 +156,7 @@ namespace OPUS.DataAccess.Dental
 
             tableMapArray = new ArrayList();
 
-            SB.Append("SELECT SeDentalcareContractID, ClinicID FROM SeDentalCareContract WHERE PatientActor_ID = @ActorID AND ClinicID is null AND CreationType = " + ((int)Opus.Core.DentalCareContract.CreationTypes.FK).ToString() + "");
+            SB.Append("SELECT SeDentalcareContractID, ClinicID FROM SeDentalCareContract WHERE PatientActor_ID = @ActorID AND ClinicID is null AND CreationType = " + ((int)OPUS.Main.DentalCareContractCreationType.FK).ToString() + "");
             
             SelectString = SB.ToString();
 

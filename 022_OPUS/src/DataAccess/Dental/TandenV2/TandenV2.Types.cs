@@ -49,11 +49,77 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class CheckPatientResponse2Type : CheckPatientResponseBaseType {
+
+        
+        private HighCostDetails2Type highcostdetailsField;
+        
+        private SubscriptionShow2Type subscriptionField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("high-cost-details")]
+        public HighCostDetails2Type highcostdetails {
+            get {
+                return this.highcostdetailsField;
+            }
+            set {
+                this.highcostdetailsField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public SubscriptionShow2Type subscription {
+            get {
+                return this.subscriptionField;
+            }
+            set {
+                this.subscriptionField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public abstract partial class CheckPatientResponseBaseType : ResponseType {
+
+        
+        private System.DateTime birthdateField;
+        
+        private bool eligbleField;
+        
+        private ATBType[] atbField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("birth-date", DataType="date")]
+        public System.DateTime birthdate {
+            get {
+                return this.birthdateField;
+            }
+            set {
+                this.birthdateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public bool eligble {
+            get {
+                return this.eligbleField;
+            }
+            set {
+                this.eligbleField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ATBType[] atb {
+            get {
+                return this.atbField;
+            }
+            set {
+                this.atbField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
@@ -141,6 +207,20 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class ErrorResponseType : ResponseType {
+
+        
+        private ErrorType[] errorField;
+        
+        /// <remarks/>
+        public ErrorType[] error {
+            get {
+                return this.errorField;
+            }
+            set {
+                this.errorField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
@@ -151,6 +231,34 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class GetMessageRequestType : RequestType {
+
+        
+        private string clinicidField;
+        
+        private string messagerequestidField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("message-request-id")]
+        public string messagerequestid {
+            get {
+                return this.messagerequestidField;
+            }
+            set {
+                this.messagerequestidField = value;
+            }
+        }
+        
     }
 
     // GetMessageResponse as TandenV3 has it, holding the V2 messages (033's ItemChoiceType6 names them)
@@ -205,11 +313,133 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class PaymentSpecificationResponseTypeReimbursedclaim {
+
+        
+        private string claimidField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("claim-id", DataType="positiveInteger")]
+        public string claimid {
+            get {
+                return this.claimidField;
+            }
+            set {
+                this.claimidField = value;
+            }
+        }
+        
+        private decimal claimamountField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("claim-amount")]
+        public decimal claimamount {
+            get {
+                return this.claimamountField;
+            }
+            set {
+                this.claimamountField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class PreAssessmentClaimRequest2Type : RequestType {
+
+        
+        private string externalidField;
+        
+        private string clinicidField;
+        
+        private string dentistidField;
+        
+        private string ItemField;
+        
+        private ItemChoiceType3 ItemElementNameField;
+        
+        private string claimidField;
+        
+        private PreAssessmentClaimRequest2TypeTreatment[] treatmentField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType3 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("claim-id", DataType="positiveInteger")]
+        public string claimid {
+            get {
+                return this.claimidField;
+            }
+            set {
+                this.claimidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public PreAssessmentClaimRequest2TypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
     }
 
     // written as PreAssessmentClaimResponseType (DataAccess/Dental/TandenMessageTypes.cs) has it
@@ -623,7 +853,7 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
         
         private string itemField;
 
-        private ItemChoiceType7 itemElementNameField;
+        private ItemChoiceType4 itemElementNameField;
 
         private string clinicidField;
         
@@ -646,7 +876,7 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
 
         /// <remarks/>
         [System.Xml.Serialization.XmlIgnoreAttribute()]
-        public ItemChoiceType7 ItemElementName {
+        public ItemChoiceType4 ItemElementName {
             get {
                 return this.itemElementNameField;
             }
@@ -697,7 +927,8 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
-    public partial class TestConnectivityResponseType : ResponseType {
+    // a receipt: the callers of FKTVTestConnectivity in every Tanden version take its answer as a ReceiptType
+    public partial class TestConnectivityResponseType : ReceiptType {
     }
 
     // written as TestRoundTripRequestType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV5/TandenMessage-1.8.xsd.cs) has it
@@ -930,15 +1161,6 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
         }
     }
 
-    // the element names of the Item choice that uses it
-    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
-    public enum ItemChoiceType7 {
-        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
-        foreignidentitynumber,
-        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
-        socialsecuritynumber,
-    }
-
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class ReimbursementType {
@@ -1037,6 +1259,21 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class SubscriptionPayment2Type {
+
+        
+        private string contractidField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("contract-id")]
+        public string contractid {
+            get {
+                return this.contractidField;
+            }
+            set {
+                this.contractidField = value;
+            }
+        }
+        
     }
 
     // written as base64Binary (Rallavik/DataAccess/Dental/TandenV6/base64Binary.cs) has it
@@ -1073,6 +1310,310 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
                 this.valueField = value;
             }
         }
+    }
+
+    // written as ATBType (DataAccess/Dental/TandenV3/TandenTypesv5.cs) has it
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace = "http://fk.se/SHS/xsd/tanden")]
+    public partial class ATBType {
+        
+        private string amountField;
+        
+        private System.DateTime startdateField;
+        
+        private System.DateTime enddateField;
+        
+        private bool usedField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute(DataType = "nonNegativeInteger")]
+        public string amount {
+            get {
+                return this.amountField;
+            }
+            set {
+                this.amountField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("start-date", DataType = "date")]
+        public System.DateTime startdate {
+            get {
+                return this.startdateField;
+            }
+            set {
+                this.startdateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("end-date", DataType = "date")]
+        public System.DateTime enddate {
+            get {
+                return this.enddateField;
+            }
+            set {
+                this.enddateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public bool used {
+            get {
+                return this.usedField;
+            }
+            set {
+                this.usedField = value;
+            }
+        }
+    }
+
+    // written as HighCostDetails2Type (DataAccess/Dental/TandenV3/TandenTypesv5.cs) has it
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace = "http://fk.se/SHS/xsd/tanden")]
+    public partial class HighCostDetails2Type {
+        
+        private decimal amountField;
+        
+        private System.DateTime startdateField;
+        
+        private System.DateTime enddateField;
+        
+        private System.DateTime lasttreatmentdateField;
+        
+        /// <remarks/>
+        public decimal amount {
+            get {
+                return this.amountField;
+            }
+            set {
+                this.amountField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("start-date", DataType = "date")]
+        public System.DateTime startdate {
+            get {
+                return this.startdateField;
+            }
+            set {
+                this.startdateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("end-date", DataType = "date")]
+        public System.DateTime enddate {
+            get {
+                return this.enddateField;
+            }
+            set {
+                this.enddateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("last-treatment-date", DataType = "date")]
+        public System.DateTime lasttreatmentdate {
+            get {
+                return this.lasttreatmentdateField;
+            }
+            set {
+                this.lasttreatmentdateField = value;
+            }
+        }
+    }
+
+    // written as SubscriptionShow2Type (DataAccess/Dental/TandenV3/TandenTypesv5.cs) has it
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace = "http://fk.se/SHS/xsd/tanden")]
+    public partial class SubscriptionShow2Type {
+        
+        private string contractidField;
+        
+        private string careprovideridField;
+        
+        private string priceField;
+        
+        private System.DateTime startdateField;
+        
+        private System.DateTime enddateField;
+        
+        private string[] diagnosisField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("contract-id", DataType = "positiveInteger")]
+        public string contractid {
+            get {
+                return this.contractidField;
+            }
+            set {
+                this.contractidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("care-provider-id", DataType = "positiveInteger")]
+        public string careproviderid {
+            get {
+                return this.careprovideridField;
+            }
+            set {
+                this.careprovideridField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute(DataType = "nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("start-date", DataType = "date")]
+        public System.DateTime startdate {
+            get {
+                return this.startdateField;
+            }
+            set {
+                this.startdateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("end-date", DataType = "date")]
+        public System.DateTime enddate {
+            get {
+                return this.enddateField;
+            }
+            set {
+                this.enddateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("diagnosis")]
+        public string[] diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PreAssessmentClaimRequest2TypeTreatment {
+
+        
+        private string itemidField;
+        
+        private string diagnosisField;
+        
+        private string treatmentField;
+        
+        private string alternatetreatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("alternate-treatment")]
+        public string alternatetreatment {
+            get {
+                return this.alternatetreatmentField;
+            }
+            set {
+                this.alternatetreatmentField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        private string priceField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
     }
 
 }

@@ -7,6 +7,36 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class CheckPatientRequest3Type : RequestType {
+
+        
+        private string ItemField;
+        
+        private ItemChoiceType1 ItemElementNameField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType1 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
     }
 
     // written as CheckPatientRequestType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV2/TandenService.cs) has it
@@ -55,6 +85,45 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public abstract partial class CheckPatientResponseBaseType : ResponseType {
+
+        
+        private System.DateTime birthdateField;
+        
+        private bool eligbleField;
+        
+        private ATBType[] atbField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("birth-date", DataType="date")]
+        public System.DateTime birthdate {
+            get {
+                return this.birthdateField;
+            }
+            set {
+                this.birthdateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public bool eligble {
+            get {
+                return this.eligbleField;
+            }
+            set {
+                this.eligbleField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ATBType[] atb {
+            get {
+                return this.atbField;
+            }
+            set {
+                this.atbField = value;
+            }
+        }
+        
     }
 
     // written as ClaimItemStatusType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV5/SHS-tanden-v23.5.5.cs) has it
@@ -150,11 +219,210 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class ErrorResponseType : ResponseType {
+
+        
+        private ErrorType[] errorField;
+        
+        /// <remarks/>
+        public ErrorType[] error {
+            get {
+                return this.errorField;
+            }
+            set {
+                this.errorField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class FullClaimRequest3Type : RequestType {
+
+        
+        private string claimidField;
+        
+        private string externalidField;
+        
+        private string clinicidField;
+        
+        private string dentistidField;
+        
+        private bool highcostresetField;
+        
+        private string ItemField;
+        
+        private ItemChoiceType3 ItemElementNameField;
+        
+        private string latesendingreasonField;
+        
+        private System.DateTime dateField;
+        
+        private ATBUsageType atbusageField;
+        
+        private FullClaimRequest3TypeStbusage stbusageField;
+        
+        private bool temporarilydisregardsubscriptionField;
+        
+        private bool temporarilydisregardsubscriptionSpecifiedField;
+        
+        private FullClaimRequest3TypeTreatment[] treatmentField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("claim-id", DataType="positiveInteger")]
+        public string claimid {
+            get {
+                return this.claimidField;
+            }
+            set {
+                this.claimidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("high-cost-reset")]
+        public bool highcostreset {
+            get {
+                return this.highcostresetField;
+            }
+            set {
+                this.highcostresetField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType3 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("late-sending-reason")]
+        public string latesendingreason {
+            get {
+                return this.latesendingreasonField;
+            }
+            set {
+                this.latesendingreasonField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("date", DataType="date")]
+        public System.DateTime date {
+            get {
+                return this.dateField;
+            }
+            set {
+                this.dateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("atb-usage")]
+        public ATBUsageType atbusage {
+            get {
+                return this.atbusageField;
+            }
+            set {
+                this.atbusageField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("stb-usage")]
+        public FullClaimRequest3TypeStbusage stbusage {
+            get {
+                return this.stbusageField;
+            }
+            set {
+                this.stbusageField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("temporarily-disregard-subscription")]
+        public bool temporarilydisregardsubscription {
+            get {
+                return this.temporarilydisregardsubscriptionField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool temporarilydisregardsubscriptionSpecified {
+            get {
+                return this.temporarilydisregardsubscriptionSpecifiedField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionSpecifiedField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public FullClaimRequest3TypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
@@ -162,20 +430,45 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
     public partial class FullClaimRequestType : RequestType {
     }
 
-    // written as Gender (DataAccess/Dental/TandenV5/dentalWEbServices.cs) has it
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
-    [System.Serializable()]
+    // the patient's gender as the facade sets it (F or M)
+    [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public enum Gender {
-        
-        K,
-        
-        X,
+        F,
+        M,
     }
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class GetMessageRequestType : RequestType {
+
+        
+        private string clinicidField;
+        
+        private string messagerequestidField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("message-request-id")]
+        public string messagerequestid {
+            get {
+                return this.messagerequestidField;
+            }
+            set {
+                this.messagerequestidField = value;
+            }
+        }
+        
     }
 
     // the element names of the Item choice that uses it
@@ -254,11 +547,173 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class PreAssessmentClaimRequest3Type : RequestType {
+
+        
+        private string externalidField;
+        
+        private string clinicidField;
+        
+        private string dentistidField;
+        
+        private string ItemField;
+        
+        private ItemChoiceType5 ItemElementNameField;
+        
+        private string reasonField;
+        
+        private PreAssessmentClaimRequest3TypeTreatment[] treatmentField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType5 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string reason {
+            get {
+                return this.reasonField;
+            }
+            set {
+                this.reasonField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public PreAssessmentClaimRequest3TypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class PreAssessmentSTBRequest3Type : RequestType {
+
+        
+        private string externalidField;
+        
+        private string clinicidField;
+        
+        private string ItemField;
+        
+        private ItemChoiceType6 ItemElementNameField;
+        
+        private string stbcauseField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType6 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("stb-cause")]
+        public string stbcause {
+            get {
+                return this.stbcauseField;
+            }
+            set {
+                this.stbcauseField = value;
+            }
+        }
+        
     }
 
     // written as QueueEmptyResponseType (DataAccess/Dental/TandenV4/API_V4_Model.cs) has it
@@ -426,16 +881,95 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class StatisticalVisitRequest3TypeTreatment {
+
+        
+        private string itemidField;
+        
+        private string diagnosisField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class SubscriptionPayment2Type {
+
+        
+        private string contractidField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("contract-id")]
+        public string contractid {
+            get {
+                return this.contractidField;
+            }
+            set {
+                this.contractidField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
-    public partial class TestConnectivityResponseType : ResponseType {
+    // a receipt: the callers of FKTVTestConnectivity in every Tanden version take its answer as a ReceiptType
+    public partial class TestConnectivityResponseType : ReceiptType {
     }
 
     // written as TestRoundTripRequestType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV5/TandenMessage-1.8.xsd.cs) has it
@@ -559,6 +1093,344 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
         foreignidentitynumber,
         [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
         socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType1 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType2 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType3 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType4 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType5 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType6 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class FullClaimRequest3TypeStbusage {
+
+        
+        private string stbamountclaimedField;
+        
+        private string stbcauseField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("stb-amount-claimed", DataType="nonNegativeInteger")]
+        public string stbamountclaimed {
+            get {
+                return this.stbamountclaimedField;
+            }
+            set {
+                this.stbamountclaimedField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("stb-cause")]
+        public string stbcause {
+            get {
+                return this.stbcauseField;
+            }
+            set {
+                this.stbcauseField = value;
+            }
+        }
+        
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class FullClaimRequest3TypeTreatment {
+
+        
+        private string itemidField;
+        
+        private string diagnosisField;
+        
+        private string[] ItemsField;
+        
+        private ItemsChoiceType[] ItemsElementNameField;
+        
+        private bool referralField;
+        
+        private bool referralSpecifiedField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string priceField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("alternate-treatment", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("treatment", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemsElementName")]
+        public string[] Items {
+            get {
+                return this.ItemsField;
+            }
+            set {
+                this.ItemsField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemsChoiceType[] ItemsElementName {
+            get {
+                return this.ItemsElementNameField;
+            }
+            set {
+                this.ItemsElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public bool referral {
+            get {
+                return this.referralField;
+            }
+            set {
+                this.referralField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool referralSpecified {
+            get {
+                return this.referralSpecifiedField;
+            }
+            set {
+                this.referralSpecifiedField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PreAssessmentClaimRequest3TypeTreatment {
+
+        
+        private string itemidField;
+        
+        private string diagnosisField;
+        
+        private string[] ItemsField;
+        
+        private ItemsChoiceType[] ItemsElementNameField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string priceField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("alternate-treatment", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("treatment", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemsElementName")]
+        public string[] Items {
+            get {
+                return this.ItemsField;
+            }
+            set {
+                this.ItemsField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemsChoiceType[] ItemsElementName {
+            get {
+                return this.ItemsElementNameField;
+            }
+            set {
+                this.ItemsElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemsChoiceType {
+        treatment,
+        [System.Xml.Serialization.XmlEnumAttribute("alternate-treatment")]
+        alternatetreatment,
+    }
+
+    // the interface names of the TandenV3 calls (as 033's TandenV2 enum names its own); the facade writes them into shs-invoked-interface
+    public enum RequestTypeShsinvokedinterface {
+        [System.Xml.Serialization.XmlEnumAttribute("Register Patient")]
+        RegisterPatient,
+        [System.Xml.Serialization.XmlEnumAttribute("Check Patient v3")]
+        CheckPatientv3,
+        [System.Xml.Serialization.XmlEnumAttribute("Validate Claim v3")]
+        ValidateClaimv3,
+        [System.Xml.Serialization.XmlEnumAttribute("Get Message")]
+        GetMessage,
+        [System.Xml.Serialization.XmlEnumAttribute("Pre-Assessment Claim v3")]
+        PreAssessmentClaimv3,
+        [System.Xml.Serialization.XmlEnumAttribute("Pre-Assessment STB v3")]
+        PreAssessmentSTBv3,
+        [System.Xml.Serialization.XmlEnumAttribute("Reverse Claim v2")]
+        ReverseClaimv2,
+        [System.Xml.Serialization.XmlEnumAttribute("Statistical Visit v3")]
+        StatisticalVisitv3,
+        [System.Xml.Serialization.XmlEnumAttribute("Submit Claim v3")]
+        SubmitClaimv3,
+        [System.Xml.Serialization.XmlEnumAttribute("Subscription Dental Care v3")]
+        SubscriptionDentalCarev3,
     }
 
 }

@@ -12,6 +12,45 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public abstract partial class CheckPatientResponseBaseType : ResponseType {
+
+        
+        private System.DateTime birthdateField;
+        
+        private bool eligbleField;
+        
+        private ATBType[] atbField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("birth-date", DataType="date")]
+        public System.DateTime birthdate {
+            get {
+                return this.birthdateField;
+            }
+            set {
+                this.birthdateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public bool eligble {
+            get {
+                return this.eligbleField;
+            }
+            set {
+                this.eligbleField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public ATBType[] atb {
+            get {
+                return this.atbField;
+            }
+            set {
+                this.atbField = value;
+            }
+        }
+        
     }
 
     // written as ClaimItemStatusType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV5/SHS-tanden-v23.5.5.cs) has it
@@ -107,6 +146,20 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class ErrorResponseType : ResponseType {
+
+        
+        private ErrorType[] errorField;
+        
+        /// <remarks/>
+        public ErrorType[] error {
+            get {
+                return this.errorField;
+            }
+            set {
+                this.errorField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
@@ -133,6 +186,34 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class GetMessageRequestType : RequestType {
+
+        
+        private string clinicidField;
+        
+        private string messagerequestidField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("message-request-id")]
+        public string messagerequestid {
+            get {
+                return this.messagerequestidField;
+            }
+            set {
+                this.messagerequestidField = value;
+            }
+        }
+        
     }
 
     // the element names of the Item choice that uses it
@@ -673,7 +754,8 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
-    public partial class TestConnectivityResponseType : ResponseType {
+    // a receipt: the callers of FKTVTestConnectivity in every Tanden version take its answer as a ReceiptType
+    public partial class TestConnectivityResponseType : ReceiptType {
     }
 
     // written as TestRoundTripRequestType (033_RALLAVIK/src/RALLAVIK/DataAccess/Dental/TandenV5/TandenMessage-1.8.xsd.cs) has it

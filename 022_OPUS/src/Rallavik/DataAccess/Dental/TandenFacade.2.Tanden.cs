@@ -12,6 +12,7 @@ using OPUS.DataAccess.Dental.TandenV2;
 
 namespace OPUS.DataAccess.Dental
 {
+    using Main = global::OPUS.Main; // Main.* here means OPUS.Main, not OPUS.DataAccess.Main
     public partial class TandenFacade : Base
     {
         private void AddPaymentResponseRow_V3(ref DataSet ds, OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type response, DataRow drResponse)

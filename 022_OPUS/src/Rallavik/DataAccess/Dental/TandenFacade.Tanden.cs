@@ -17,6 +17,7 @@ using System.IO;
 
 namespace OPUS.DataAccess.Dental
 {
+    using Main = global::OPUS.Main; // Main.* here means OPUS.Main, not OPUS.DataAccess.Main
     public partial class TandenFacade:Base
     {
         /// <summary>
@@ -238,15 +239,15 @@ namespace OPUS.DataAccess.Dental
                        }//We have a claim
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse3Type) || getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentClaimResponse2Type))
                        {
-                           erm["ResponseType"] = (short)FKResoponseType.PreAssessmentClaim; 
+                           erm["ResponseType"] = (short)FKResoponseType.PreAssessment; 
                        }//We have a pre-assessed claim
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponseType) || getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SubscriptionDentalCareNotificationResponse3Type))
                        {
-                           erm["ResponseType"] = (short)FKResoponseType.Login;
+                           erm["ResponseType"] = (short)FKResoponseType.Subscription;
                        }//We have a login
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PaymentSpecificationResponse2Type))
                        {
-                           erm["ResponseType"] = (short)FKResoponseType.Bitfile;
+                           erm["ResponseType"] = (short)FKResoponseType.Payment;
                        }//We have a bitfile
 
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ErrorMessageType))
@@ -256,7 +257,7 @@ namespace OPUS.DataAccess.Dental
 
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.TestRoundTripResponseType))
                        {
-                           erm["ResponseType"] = (short)FKResoponseType.Test;
+                           erm["ResponseType"] = (short)FKResoponseType.TestRoundTrip;
                        }//We have a test round trip
 
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ReverseClaimResponseType))
@@ -269,11 +270,11 @@ namespace OPUS.DataAccess.Dental
                        }
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.SendAttachmentResponse2Type))
                        {
-                           erm["ResponseType"] = (short)FKResoponseType.AttachmentReceipt;
+                           erm["ResponseType"] = (short)FKResoponseType.SendAttachmentResponse;
                        }
                        if (getMessageResponseType1.Item.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.PreAssessmentSTBResponse3Type))
                        {
-                           erm["ResponseType"] = (short)FKResoponseType.PreAssessmentClaimAmount;
+                           erm["ResponseType"] = (short)FKResoponseType.PreAssessmentSTB;
                        }
 
                        erm["Business_ID"] = businessID;

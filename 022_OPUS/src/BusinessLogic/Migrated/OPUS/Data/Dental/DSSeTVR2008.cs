@@ -299,6 +299,30 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.Data.Dental
                 set { this["LastTreatmentDate"] = value; }
             }
 
+            public decimal StbAmountAvailable
+            {
+                get { return (decimal)this["StbAmountAvailable"]; }
+                set { this["StbAmountAvailable"] = value; }
+            }
+
+            public DateTime StbValidFrom
+            {
+                get { return (DateTime)this["StbValidFrom"]; }
+                set { this["StbValidFrom"] = value; }
+            }
+
+            public DateTime StbValidTo
+            {
+                get { return (DateTime)this["StbValidTo"]; }
+                set { this["StbValidTo"] = value; }
+            }
+
+            public string PatientStbId
+            {
+                get { return (string)this["PatientStbId"]; }
+                set { this["PatientStbId"] = value; }
+            }
+
             public bool FKRegistered
             {
                 get { return (bool)this["FKRegistered"]; }
