@@ -111,6 +111,7 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
         }
         
         /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("atb")]
         public ATBType[] atb {
             get {
                 return this.atbField;
@@ -212,6 +213,7 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
         private ErrorType[] errorField;
         
         /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("error")]
         public ErrorType[] error {
             get {
                 return this.errorField;
@@ -431,6 +433,7 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
         }
         
         /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
         public PreAssessmentClaimRequest2TypeTreatment[] treatment {
             get {
                 return this.treatmentField;

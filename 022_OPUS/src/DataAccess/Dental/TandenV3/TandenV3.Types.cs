@@ -115,6 +115,7 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
         }
         
         /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("atb")]
         public ATBType[] atb {
             get {
                 return this.atbField;
@@ -224,6 +225,7 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
         private ErrorType[] errorField;
         
         /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("error")]
         public ErrorType[] error {
             get {
                 return this.errorField;
@@ -414,6 +416,7 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
         }
         
         /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
         public FullClaimRequest3TypeTreatment[] treatment {
             get {
                 return this.treatmentField;
@@ -631,6 +634,7 @@ namespace OPUS.DataAccess.Dental.TandenV3 {
         }
         
         /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
         public PreAssessmentClaimRequest3TypeTreatment[] treatment {
             get {
                 return this.treatmentField;

@@ -42,6 +42,7 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
         }
         
         /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("atb")]
         public ATBType[] atb {
             get {
                 return this.atbField;
@@ -151,6 +152,7 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
         private ErrorType[] errorField;
         
         /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("error")]
         public ErrorType[] error {
             get {
                 return this.errorField;
