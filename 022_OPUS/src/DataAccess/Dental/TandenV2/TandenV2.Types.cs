@@ -228,6 +228,153 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class FullClaimRequestType : RequestType {
+
+        
+        private string externalidField;
+        
+        private string clinicidField;
+        
+        private string dentistidField;
+        
+        private bool highcostresetField;
+        
+        private string ItemField;
+        
+        private ItemChoiceType2 ItemElementNameField;
+        
+        private string latesendingreasonField;
+        
+        private string claimidField;
+        
+        private System.DateTime dateField;
+        
+        private ATBUsageType atbusageField;
+        
+        private FullClaimRequestTypeTreatment[] treatmentField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("high-cost-reset")]
+        public bool highcostreset {
+            get {
+                return this.highcostresetField;
+            }
+            set {
+                this.highcostresetField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType2 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("late-sending-reason")]
+        public string latesendingreason {
+            get {
+                return this.latesendingreasonField;
+            }
+            set {
+                this.latesendingreasonField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("claim-id", DataType="positiveInteger")]
+        public string claimid {
+            get {
+                return this.claimidField;
+            }
+            set {
+                this.claimidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("date", DataType="date")]
+        public System.DateTime date {
+            get {
+                return this.dateField;
+            }
+            set {
+                this.dateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("atb-usage")]
+        public ATBUsageType atbusage {
+            get {
+                return this.atbusageField;
+            }
+            set {
+                this.atbusageField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public FullClaimRequestTypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
@@ -1605,6 +1752,100 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
         }
         
         private string priceField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class FullClaimRequestTypeTreatment {
+
+        
+        private string itemidField;
+        
+        private string diagnosisField;
+        
+        private string treatmentField;
+        
+        private string alternatetreatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string priceField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("alternate-treatment")]
+        public string alternatetreatment {
+            get {
+                return this.alternatetreatmentField;
+            }
+            set {
+                this.alternatetreatmentField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
         
         /// <remarks/>
         [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
