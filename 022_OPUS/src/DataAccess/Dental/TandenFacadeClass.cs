@@ -4,7 +4,8 @@ using System.IO;
 
 namespace OPUS.DataAccess.Dental
 {
-    public partial class TandenFacade : OPUS.DataAccess.Dental.Base
+    using General = global::OPUS.General; // General.* here means OPUS.General, not OPUS.DataAccess.General
+    public partial class TandenFacade : OPUS.DataAccess.Base
     {
         /// <summary>
         /// Metoden fisker ut ikke behandlede svar på preauthorization. 

@@ -7,6 +7,36 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class CheckPatientRequest3Type : RequestType {
+
+        
+        private string ItemField;
+        
+        private ItemChoiceType ItemElementNameField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
@@ -172,17 +202,200 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class FullClaimRequest4Type : RequestType {
+
+        
+        private string claimidField;
+        
+        private string externalidField;
+        
+        private string clinicidField;
+        
+        private string dentistidField;
+        
+        private bool highcostresetField;
+        
+        private string ItemField;
+        
+        private ItemChoiceType2 ItemElementNameField;
+        
+        private string latesendingreasonField;
+        
+        private System.DateTime dateField;
+        
+        private ATBUsageType2 atbusageField;
+        
+        private FullClaimRequest4TypeStbusage stbusageField;
+        
+        private bool temporarilydisregardsubscriptionField;
+        
+        private bool temporarilydisregardsubscriptionSpecifiedField;
+        
+        private FullClaimRequest4TypeTreatment[] treatmentField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("claim-id", DataType="positiveInteger")]
+        public string claimid {
+            get {
+                return this.claimidField;
+            }
+            set {
+                this.claimidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("high-cost-reset")]
+        public bool highcostreset {
+            get {
+                return this.highcostresetField;
+            }
+            set {
+                this.highcostresetField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType2 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("late-sending-reason")]
+        public string latesendingreason {
+            get {
+                return this.latesendingreasonField;
+            }
+            set {
+                this.latesendingreasonField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("date", DataType="date")]
+        public System.DateTime date {
+            get {
+                return this.dateField;
+            }
+            set {
+                this.dateField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("atb-usage")]
+        public ATBUsageType2 atbusage {
+            get {
+                return this.atbusageField;
+            }
+            set {
+                this.atbusageField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("stb-usage")]
+        public FullClaimRequest4TypeStbusage stbusage {
+            get {
+                return this.stbusageField;
+            }
+            set {
+                this.stbusageField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("temporarily-disregard-subscription")]
+        public bool temporarilydisregardsubscription {
+            get {
+                return this.temporarilydisregardsubscriptionField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool temporarilydisregardsubscriptionSpecified {
+            get {
+                return this.temporarilydisregardsubscriptionSpecifiedField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionSpecifiedField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public FullClaimRequest4TypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
     }
 
-    // written as Gender (DataAccess/Dental/TandenV5/dentalWEbServices.cs) has it
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.17929")]
-    [System.Serializable()]
+    // the patient's gender as the facade sets it
+    [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public enum Gender {
-        
-        K,
-        
-        X,
+        Female,
+        Male,
     }
 
     [System.SerializableAttribute()]
@@ -276,11 +489,174 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class PreAssessmentClaimRequest4Type : RequestType {
+
+        
+        private string externalidField;
+        
+        private string clinicidField;
+        
+        private string dentistidField;
+        
+        private string ItemField;
+        
+        private ItemChoiceType4 ItemElementNameField;
+        
+        private string reasonField;
+        
+        private PreAssessmentClaimRequest4TypeTreatment[] treatmentField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType4 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string reason {
+            get {
+                return this.reasonField;
+            }
+            set {
+                this.reasonField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public PreAssessmentClaimRequest4TypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class PreAssessmentSTBRequest3Type : RequestType {
+
+        
+        private string externalidField;
+        
+        private string clinicidField;
+        
+        private string ItemField;
+        
+        private ItemChoiceType5 ItemElementNameField;
+        
+        private string stbcauseField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string))]
+        [System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType5 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("stb-cause")]
+        public string stbcause {
+            get {
+                return this.stbcauseField;
+            }
+            set {
+                this.stbcauseField = value;
+            }
+        }
+        
     }
 
     [System.SerializableAttribute()]
@@ -543,6 +919,69 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class StatisticalVisitRequest3TypeTreatment {
+
+        
+        private string itemidField;
+        
+        private string diagnosisField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
     }
 
     // written as SubscriptionDentalCareNotificationRequest3Type (DataAccess/Dental/TandenV3/SubscriptionDentalCareNotificationRequest3Type.cs) has it
@@ -662,7 +1101,7 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
         
         private string itemField;
         
-        private ItemChoiceType4 itemElementNameField;
+        private ItemChoiceType7 itemElementNameField;
         
         private string clinicidField;
         
@@ -698,7 +1137,7 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
         
         /// <remarks/>
         [System.Xml.Serialization.XmlIgnoreAttribute()]
-        public ItemChoiceType4 ItemElementName {
+        public ItemChoiceType7 ItemElementName {
             get {
                 return this.itemElementNameField;
             }
@@ -800,6 +1239,8 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public enum ValidateClaimItemStatusType {
         
+        A, // the approval the facade compares with (TandenFacade.TVv4.Tanden)
+        
         S,
         
         R,
@@ -891,6 +1332,329 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
                 this.valueField = value;
             }
         }
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType1 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType2 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType3 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType5 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType6 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the patient-identity choice (foreign identity number or Swedish social security number) of an Item; the facade passes it
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType7 {
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+
+    // the interface names of the TandenV4 calls (as 033's TandenV2 enum names its own); the facade writes them into shs-invoked-interface
+    public enum RequestTypeShsinvokedinterface {
+        [System.Xml.Serialization.XmlEnumAttribute("Register Patient")]
+        RegisterPatient,
+        [System.Xml.Serialization.XmlEnumAttribute("Check Patient v3")]
+        CheckPatientv3,
+        [System.Xml.Serialization.XmlEnumAttribute("Validate Claim v4")]
+        ValidateClaimv4,
+        [System.Xml.Serialization.XmlEnumAttribute("Get Message")]
+        GetMessage,
+        [System.Xml.Serialization.XmlEnumAttribute("Pre-Assessment Claim v4")]
+        PreAssessmentClaimv4,
+        [System.Xml.Serialization.XmlEnumAttribute("Pre-Assessment STB v3")]
+        PreAssessmentSTBv3,
+        [System.Xml.Serialization.XmlEnumAttribute("Reverse Claim v2")]
+        ReverseClaimv2,
+        [System.Xml.Serialization.XmlEnumAttribute("Statistical Visit v3")]
+        StatisticalVisitv3,
+        [System.Xml.Serialization.XmlEnumAttribute("Submit Claim v4")]
+        SubmitClaimv4,
+        [System.Xml.Serialization.XmlEnumAttribute("Subscription Dental Care v3")]
+        SubscriptionDentalCarev3,
+        [System.Xml.Serialization.XmlEnumAttribute("Subscription Dental Care v4")]
+        SubscriptionDentalCarev4,
+        [System.Xml.Serialization.XmlEnumAttribute("Test Connectivity")]
+        TestConnectivity,
+        [System.Xml.Serialization.XmlEnumAttribute("Test Round-Trip")]
+        TestRoundTrip,
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class FullClaimRequest4TypeStbusage {
+
+        
+        private string stbamountclaimedField;
+        
+        private string stbcauseField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("stb-amount-claimed", DataType="nonNegativeInteger")]
+        public string stbamountclaimed {
+            get {
+                return this.stbamountclaimedField;
+            }
+            set {
+                this.stbamountclaimedField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("stb-cause")]
+        public string stbcause {
+            get {
+                return this.stbcauseField;
+            }
+            set {
+                this.stbcauseField = value;
+            }
+        }
+        
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class FullClaimRequest4TypeTreatment {
+
+        
+        private string itemidField;
+        
+        private string diagnosisField;
+        
+        private string treatmentField;
+        
+        private bool referralField;
+        
+        private bool referralSpecifiedField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string priceField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public bool referral {
+            get {
+                return this.referralField;
+            }
+            set {
+                this.referralField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool referralSpecified {
+            get {
+                return this.referralSpecifiedField;
+            }
+            set {
+                this.referralSpecifiedField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PreAssessmentClaimRequest4TypeTreatment {
+
+        
+        private string itemidField;
+        
+        private string diagnosisField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string priceField;
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlAttributeAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        /// <remarks/>
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        /// <remarks/>
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemsChoiceType {
+        treatment,
+        [System.Xml.Serialization.XmlEnumAttribute("alternate-treatment")]
+        alternatetreatment,
     }
 
 }
