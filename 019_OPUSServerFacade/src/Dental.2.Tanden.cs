@@ -196,22 +196,7 @@ namespace OPUS.Server.Facade
 			return tandenFacade.TandenSubmitAndSaveClaimRequest_V3(strUserSSN, businessID, organizationNumber, currentRow, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
 		}
 
-		/// <summary>
-		/// Round-trip testing method TandenRTRequest
-		/// </summary>
-		public Guid TandenTestRoundTrip_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenTestRoundTrip_V3(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
-		}
 
-		public Guid TandenTestConnectivity_V3(string strUserSSN, int businessID, string organizationNo)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenTestConnectivity_V3(strUserSSN, businessID, organizationNo);
-		}
 
 		/// <summary>
 		/// Virtual overload taking actor ids instead of a DataSet; it returns nothing, so any
@@ -224,24 +209,7 @@ namespace OPUS.Server.Facade
 			tf.CheckPatients_V3(actors, businessID, userSSN, orgNo);
 		}
 
-		/// <summary>
-		/// The three TandenGetMessage_V3 overloads differ by requestID and saveToDB; the two
-		/// overloads returning int and the one returning FKResponseResultType map to different data
-		/// layer results.
-		/// </summary>
-		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID);
-		}
 
-		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, Guid requestID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID, requestID);
-		}
 
 		/// <summary>
 		/// Gets a specified message
@@ -290,16 +258,6 @@ namespace OPUS.Server.Facade
 			return tandenFacade.GetPreAssessmentSTBResponse_V3(businessID);
 		}
 
-		/// <summary>
-		/// Gets all messages with type TestRoundTripResponse
-		/// </summary>
-		/// <returns>A dataset that needs to be saved to DB</returns>
-		public DataSet TandenGetTestRoundTripResponse_V3(int businessID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.GetTestRoundTripResponse_V3(businessID);
-		}
 
 		/// <summary>
 		/// Gets all messages of the error response type for the business; like the other response
@@ -387,21 +345,6 @@ namespace OPUS.Server.Facade
 			return tandenFacade.GetPaymentSpecificationByID_V3(Guid.Empty, messageID);
 		}
 
-		/// <summary>
-		/// Overload without requestID; the overload below also forwards one request id.
-		/// </summary>
-		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID);
-		}
 
-		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID, Guid requestID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID, requestID);
-		}		
     }
 }

@@ -320,12 +320,6 @@ namespace OPUS.Server.Facade
       return tf.TandenGetMessage_V2(strUserSSN, businessID, organizationNumber, clinicID, requestID, saveToDB);
     }
 
-    public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
-    {
-      TandenFacade tf = new TandenFacade();
-      tf.LoginInfo = this.LoginInfo;
-      return tf.GetSubmitClaimResponse_V2(businessID);
-    }
 
     public DataSet TandenGetPreAssessmentClaimResponse_V2(int businessID)
     {
@@ -452,30 +446,8 @@ namespace OPUS.Server.Facade
       return tf.CountPreviousClaims_V2(ClinicID, PatientID, date, onlyNonSubmitted);
     }
 
-    /// <summary>
-    /// The ProcessClaimResponses_V2 overloads differ only by requestID, which narrows processing to
-    /// a single request.
-    /// </summary>
-    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID)
-    {
-      TandenFacade tf = new TandenFacade();
-      tf.LoginInfo = this.LoginInfo;
-      return tf.ProcessClaimResponses_V2(businessID, clinicID);
-    }
 
-    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, Guid requestID)
-    {
-      TandenFacade tf = new TandenFacade();
-      tf.LoginInfo = this.LoginInfo;
-      return tf.ProcessClaimResponses_V2(businessID, clinicID, requestID);
-    }
 
-    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
-    {
-      TandenFacade tf = new TandenFacade();
-      tf.LoginInfo = this.LoginInfo;
-      return tf.ProcessDentalCareContractResponses_V2(businessID, clinicID);
-    }
 
     /// <summary>
     /// Returns the examination data from Dental for the passed in ExaminationID
