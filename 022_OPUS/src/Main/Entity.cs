@@ -743,6 +743,10 @@ namespace OPUS.Main
         Common = 687,
         // 055's recall settings window (its save and update buttons). The value is new: OpusDBPredef names no
         // such entity.
-        SchedulerSetting = 684
+        SchedulerSetting = 684,
+        // 055's appointment grid checks the update right on a booking and on a working hour under these names: the
+        // Booking and WorkingHour entities under other names.
+        UserInterfaceScheduleBooking = Booking,
+        UserInterfaceScheduleWorkingHour = WorkingHour
     }
 }

@@ -274,7 +274,9 @@ namespace OPUS.Main
         // University type under another name.
         SEAM_HIU = University,
         // 032's PatientUIBase sends Sectra messages only in the Norwegian DentalCare type; stands nowhere: new bit.
-        DentalCare = 131072
+        DentalCare = 131072,
+        // 055's frmToday shows the clinical view of today's list in this minor type; stands nowhere: new bit.
+        Clinical = 262144
     }
 
     [Serializable]

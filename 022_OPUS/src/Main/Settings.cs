@@ -286,7 +286,10 @@ namespace OPUS.Main
         ShowPersonalAppointmentTexts = ShowOnlyPersonalAppointmentTexts,
         Callcenter = Callcenterfunction,
         autoUpdateScheduler = AutomaticallyUpdateScheduler,
-        autoUpdateIntervalScheduler = AutomaticallyUpdateSchedulerInterval
+        autoUpdateIntervalScheduler = AutomaticallyUpdateSchedulerInterval,
+        // 055's appointment grid: do not hatch other clinics' working hours in the planner. The value is new: no SQL or
+        // seed data of the first commit names it.
+        DoNotShadeOthersWorkingHours = 50
     }
 
     [Serializable]

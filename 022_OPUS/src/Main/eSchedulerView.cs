@@ -10,6 +10,12 @@ namespace OPUS.Main
     {
         Scheduler = 1,
         WorkingHours = 2,
-        ScheduleBookings = 3
+        ScheduleBookings = 3,
+        // 055's frmScheduler names its views after another version: the appointment book (TimeBook) and the
+        // schedule's bookings view (Bookings) are the views above under other names; the schedule view of bookings
+        // together with working hours stands in no other form: new.
+        TimeBook = Scheduler,
+        Bookings = ScheduleBookings,
+        BookingsAndWorkingHours = 4
     }
 }
