@@ -88,16 +88,26 @@ namespace OPUS.UI.Scheduler
             get { return _columns; }
         }
 
+        /// <summary>The shown days; setting them makes the columns anew (SchedulerUI fills the bookings into the columns next).</summary>
         public Dates Dates
         {
             get { return _dates; }
-            set { _dates = value; }
+            set
+            {
+                _dates = value;
+                CreateColumns();
+            }
         }
 
+        /// <summary>The resources of each day; setting them makes the columns anew.</summary>
         public new Resources Resources
         {
             get { return _resources; }
-            set { _resources = value; }
+            set
+            {
+                _resources = value;
+                CreateColumns();
+            }
         }
 
         public UIScheduler ObjUI
@@ -334,6 +344,35 @@ namespace OPUS.UI.Scheduler
             set { _millisecondsToStartDrag = value; }
         }
         #endregion
+
+        /// <summary>
+        /// One column per shown day and resource, day by day in date order, the resources of a day in their order
+        /// (virtual resources, the personal book, only with ShowPersonalAppBook, as IniGrid counts the columns per day);
+        /// Col is the column's index. GetImageForPrint calls it, then RebindDataToColumns and IniGrid.
+        /// </summary>
+        private void CreateColumns()
+        {
+            _columns.Clear();
+            if (_dates == null || _resources == null)
+                return;
+
+            for (int d = 0; d < _dates.Count; d++)
+            {
+                DateTime date = _dates[d].Date;
+                for (int r = 0; r < _resources.Count; r++)
+                {
+                    Resource resource = _resources[r];
+                    if (resource == null || (resource.Virtual && !_showPersonalAppBook))
+                        continue;
+
+                    Column column = new Column(resource, date, false);
+                    column.Col = _columns.Count;
+                    _columns.Add(column);
+                }
+            }
+
+            IniGrid();
+        }
 
         #region Handlers wired by InitializeComponent
         // They stand nowhere; each does only what the grid's own uses of its timer and fields show.

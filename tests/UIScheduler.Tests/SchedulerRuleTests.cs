@@ -157,5 +157,43 @@ namespace UIScheduler.Tests
             Assert.Equal(8, cell.Hour);
             Assert.Equal(30, cell.Minute);
         }
+
+        // The grid places a booking by its start and length: with the grid's first row height (6 px per 10-minute row,
+        // 3 px per five-minute row) a booking from 09:00 for 30 minutes starts 108 five-minute rows (324 px) below
+        // the column top, where the column background draws the 09:00 row line, and is 30 / 5 * 3 + 1 px high
+        // (one shared border pixel); the booking lands in the column of its day and resource.
+        [Fact]
+        public void GridPlacesBookingByStartAndLength()
+        {
+            OpusAppGrid grid = new OpusAppGrid();
+            grid.Size = new Size(600, 400);
+
+            Resource chair = new Resource(7, "Chair", "Chair 1", "", "");
+            Resources resources = new Resources();
+            resources.Add("7", chair);
+            Dates dates = new Dates();
+            dates.Add(new DateToDisplay(Day));
+            dates.Add(new DateToDisplay(Day.AddDays(1)));
+            grid.Resources = resources;
+            grid.Dates = dates;
+
+            Booking booking = NewBooking(Day.AddDays(1).AddHours(9), 30);
+            booking.Resource = chair;
+            grid.Bookings.Add(booking, false);
+            grid.SwitchTimeSlotView();
+
+            Assert.Equal(2, grid.Columns.Count);
+            Assert.Equal(0, grid.Columns[0].Timeslots.Count);
+            Assert.Same(booking, grid.Columns[1].Timeslots[0]);
+
+            MethodInfo m = typeof(OpusAppGrid).GetMethod("GetRectangleFromTimeSlot", BindingFlags.Instance | BindingFlags.NonPublic, null,
+                new Type[] { typeof(TimeSlot), typeof(int), typeof(int), typeof(int) }, null);
+            Rectangle r = (Rectangle)m.Invoke(grid, new object[] { booking, 0, 0, 100 });
+
+            Assert.Equal((new Time(9, 0).FiveMinutesRow - 1) * 3, r.Y);
+            Assert.Equal(324, r.Y);
+            Assert.Equal(19, r.Height);
+            Assert.Equal(100, r.Width);
+        }
     }
 }
