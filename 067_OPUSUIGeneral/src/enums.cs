@@ -174,7 +174,9 @@ namespace OPUS.UI.General
         UI_Health,
         PatientHealthHistory,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
-        PrintOrPreview = PrintPreview
+        PrintOrPreview = PrintPreview,
+		// 055's frmScheduler prints the appointment card under this name.
+		AppointmentCard = AppmtCard
 	}
 
 	/// <summary>

@@ -276,7 +276,9 @@ namespace OPUS.Main
         // 032's PatientUIBase sends Sectra messages only in the Norwegian DentalCare type; stands nowhere: new bit.
         DentalCare = 131072,
         // 055's frmToday shows the clinical view of today's list in this minor type; stands nowhere: new bit.
-        Clinical = 262144
+        Clinical = 262144,
+        // 055's frmScheduler loads company-specific report texts in the Danish Dalnovik build; stands nowhere: new bit.
+        Dalnovik = 524288
     }
 
     [Serializable]
@@ -463,7 +465,9 @@ namespace OPUS.Main
         // 032's frmPriceGroup asks Full: full control.
         Full = FullControl,
         // 032's frmEmailSettings asks AddEdit of its save button and boxes: adding and editing, the WRITE right.
-        AddEdit = WRITE
+        AddEdit = WRITE,
+        // 055's frmScheduler: the right to send SMS/e-mail reminders, an executing right.
+        SendAccess = Execute
     }
 
     [Serializable]

@@ -97,7 +97,9 @@ namespace OPUS.Main
         Off = Inactive,
         // 032's SMS.TestSMS: SMS possible (Enabled) or not (Blocked).
         Enabled = Active,
-        Blocked = Inactive
+        Blocked = Inactive,
+        // 055's frmScheduler enables sending when the SMS service is in full use: the active state.
+        Full = Active
     }
 
     /// <summary>

@@ -289,7 +289,15 @@ namespace OPUS.Main
         autoUpdateIntervalScheduler = AutomaticallyUpdateSchedulerInterval,
         // 055's appointment grid: do not hatch other clinics' working hours in the planner. The value is new: no SQL or
         // seed data of the first commit names it.
-        DoNotShadeOthersWorkingHours = 50
+        DoNotShadeOthersWorkingHours = 50,
+        // 055's frmScheduler names settings above under other names (the recall stamp on working hours, the number of
+        // days shown, refresh the shared planner when the window is activated).
+        AcceptRecall = WorkingHourAcceptRecall,
+        numOfDaysDisplay = ShowNumberOfDays,
+        AutoRefreshSharedPlanner = UpdateSchedulerWhenActivated,
+        // 055's frmScheduler: the planner is a group planner (no personal or schema view). New: no SQL or seed data of
+        // the first commit names it.
+        PlannerIsGroupPlanner = 51
     }
 
     [Serializable]

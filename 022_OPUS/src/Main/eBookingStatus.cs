@@ -25,6 +25,8 @@ namespace OPUS.Main
         // 055's repeat booking writes its new rows as Booked and reads its removed ones as Deleted: the booking in
         // force and the one deleted in the appointment book.
         Booked = Active,
-        Deleted = DeletedBySchedular
+        Deleted = DeletedBySchedular,
+        // 055's frmScheduler (cancel a booking) spells it this way.
+        Canceled = Cancelled
     }
 }

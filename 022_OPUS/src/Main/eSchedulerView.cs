@@ -16,6 +16,8 @@ namespace OPUS.Main
         // together with working hours stands in no other form: new.
         TimeBook = Scheduler,
         Bookings = ScheduleBookings,
-        BookingsAndWorkingHours = 4
+        BookingsAndWorkingHours = 4,
+        // 055's frmScheduler switches between the book and the sitting graph; stands nowhere: new.
+        SittingGraph = 5
     }
 }
