@@ -5,19 +5,19 @@ namespace OPUS.UI.Scheduler
 
     using OPUS.Global;
     using OPUS.BusinessLogic;
-    using OPUS.BusinessRule;
+    // stands nowhere: using OPUS.BusinessRule;
     using OPUS.Data.Main;
-    using OPUS.ConfigReader;
+    // stands nowhere: using OPUS.ConfigReader;
     using OPUS.UI.Main;
     using OPUS.UI.General;
     using OPUS.Main;
-    using OPUS.Synchronizer;
-    using OPUS.ELDERIXServices;
+    // stands nowhere: using OPUS.Synchronizer;
+    // stands nowhere: using OPUS.ELDERIXServices;
     using OPUS.BusinessLogic.Controllers;
 
     using Infragistics.Win.UltraWinGrid;
 
-    using OPUS.Archive;
+    // stands nowhere: using OPUS.Archive;
     using log4net;
 
     /// <summary>
@@ -205,18 +205,6 @@ namespace OPUS.UI.Scheduler
 
         }
 
-        private void btnPublishToWeb_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                frmSchedulerPublishToWeb publishToWeb = new frmSchedulerPublishToWeb();
-                publishToWeb.ShowDialog();
-            }
-            catch(Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
         #endregion
 

@@ -6,26 +6,26 @@ using System.Drawing;
 using OPUS.UI;
 using OPUS.UI.General;
 
-using OPUSColours;
+// stands nowhere: using OPUSColours;
 
-using TimeSlots;
+// stands nowhere: using TimeSlots;
 
 using OPUS.BusinessLogic;
 
-using OPUS.Core;
+// stands nowhere: using OPUS.Core;
 
-using OPUSBinding;
+// stands nowhere: using OPUSBinding;
 
-using OpusKlient;
+// stands nowhere: using OpusKlient;
 
-using OPUSLogging;
-using OPUSGlobal;
-using OPUSLogin;
+// stands nowhere: using OPUSLogging;
+// stands nowhere: using OPUSGlobal;
+// stands nowhere: using OPUSLogin;
 
-using OPUS.UI.Booking;
+// stands nowhere: using OPUS.UI.Booking;
 
-using OPUSAccess;
-using OPUS.UI.Planner;
+// stands nowhere: using OPUSAccess;
+// stands nowhere: using OPUS.UI.Planner;
 using OPUS.UI.Main;
 using System.Collections.Generic;
 using System.Linq;
@@ -284,7 +284,6 @@ namespace OPUS.UI.Scheduler
             this.mnuPrint.ItemData = 0;
             this.mnuPrint.Parent = null;
             this.mnuPrint.Text = "Print";
-            this.mnuPrint.Click += new System.EventHandler(this.mnuPrint_Click);
             // 
             // mnuPrintAbsentee
             // 
@@ -423,7 +422,6 @@ namespace OPUS.UI.Scheduler
             // 
             this.mnuAbsent.Index = 21;
             this.mnuAbsent.Text = "Absent";
-            this.mnuAbsent.Click += new System.EventHandler(this.mnuAbsent_Click);
             // 
             // mnuSeparator5
             // 
@@ -439,7 +437,6 @@ namespace OPUS.UI.Scheduler
             this.mnuPatientArrived.ItemData = 0;
             this.mnuPatientArrived.Parent = null;
             this.mnuPatientArrived.Text = "Patient has arrived";
-            this.mnuPatientArrived.Click += new System.EventHandler(this.mnuPatientArrived_Click);
             // 
             // mnuPatientReadyThankYouForVisiting
             // 
@@ -722,7 +719,6 @@ namespace OPUS.UI.Scheduler
             this.btnPublishToWeb.TabIndex = 139;
             this.btnPublishToWeb.Text = "Publish to web";
             this.btnPublishToWeb.UseVisualStyleBackColor = true;
-            this.btnPublishToWeb.Click += new System.EventHandler(this.btnPublishToWeb_Click);
             // 
             // chkScheduleBookings
             // 
@@ -1558,7 +1554,6 @@ namespace OPUS.UI.Scheduler
             this.mnuDeleteWorkingHour.ItemData = 0;
             this.mnuDeleteWorkingHour.Parent = null;
             this.mnuDeleteWorkingHour.Text = "Delete";
-            this.mnuDeleteWorkingHour.Click += new System.EventHandler(this.mnuDeleteWorkingHour_Click);
             // 
             // mnuWorkingHourAcceptRecall
             // 

@@ -1,0 +1,21 @@
+// Designer statements that wire handlers which wait in frmScheduler.Waiting.cs (left out): moved unchanged out of
+// frmScheduler.4.cs InitializeComponent; each goes back to its place as its handler joins. Left out of the build.
+namespace OPUS.UI.Scheduler
+{
+    partial class frmScheduler
+    {
+        private void WaitingHandlers_frmScheduler_4_cs()
+        {
+            // frmScheduler.4.cs line 287
+            this.mnuPrint.Click += new System.EventHandler(this.mnuPrint_Click);
+            // frmScheduler.4.cs line 426
+            this.mnuAbsent.Click += new System.EventHandler(this.mnuAbsent_Click);
+            // frmScheduler.4.cs line 442
+            this.mnuPatientArrived.Click += new System.EventHandler(this.mnuPatientArrived_Click);
+            // frmScheduler.4.cs line 725
+            this.btnPublishToWeb.Click += new System.EventHandler(this.btnPublishToWeb_Click);
+            // frmScheduler.4.cs line 1561
+            this.mnuDeleteWorkingHour.Click += new System.EventHandler(this.mnuDeleteWorkingHour_Click);
+        }
+    }
+}
