@@ -195,5 +195,32 @@ namespace UIScheduler.Tests
             Assert.Equal(19, r.Height);
             Assert.Equal(100, r.Width);
         }
+
+        // A provider takes at most the planner's number of recalls a day: each BlockedRecallDates row of the day (the
+        // date as yyyy/MM/dd text) is one recall taken; reaching the limit blocks the day, other days stay open, and a
+        // limit of 0 means no limit.
+        [Fact]
+        public void RecallDayIsBlockedAtTheDailyLimit()
+        {
+            DataSet ds = new DataSet();
+            DataTable blocked = ds.Tables.Add("BlockedRecallDates");
+            blocked.Columns.Add("TheDate", typeof(string));
+            for (int i = 0; i < 3; i++)
+                blocked.Rows.Add("2026/03/04");
+            blocked.Rows.Add("2026/03/05");
+
+            MethodInfo m = typeof(OPUS.UI.Scheduler.UIScheduler).GetMethod("CheckIfProviderIsBlockedForRecallThisDay", BindingFlags.Instance | BindingFlags.NonPublic);
+            Func<DateTime, int, bool> found = (date, max) =>
+            {
+                object[] args = new object[] { (byte)1, date, date.AddHours(1), false, ds, max };
+                m.Invoke(NewFacade(), args);
+                return (bool)args[3];
+            };
+
+            Assert.False(found(Day.AddHours(9), 3));
+            Assert.True(found(Day.AddHours(9), 4));
+            Assert.True(found(Day.AddDays(1).AddHours(9), 3));
+            Assert.True(found(Day.AddHours(9), 0));
+        }
     }
 }
