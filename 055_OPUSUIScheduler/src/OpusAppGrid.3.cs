@@ -461,5 +461,49 @@ namespace OPUS.UI.Scheduler
 			return false;
 		}
 		#endregion
+
+		private bool MouseOverResizeBooking(int X, int Y,ref DragType dragType)
+		{
+			try
+			{
+				TimeSlot ts =GetTimeSlotFromXY(X,Y,false, false);
+				if (ts!=null)
+				{
+					if (ts.Selected)
+					{
+						// Offset by ImageY for the scroll position. The bottom 3 px strip means
+						// south and the top 3 px strip means north. For Y=100, H=40 the south
+						// strip is 137 to 139 and the north strip is 100 to 102. South is tested
+						// first, so on very short bookings south wins.
+						Rectangle drawRect=GetRectangleFromTimeSlot(ts,ts.Column.Rect.X,-this.ImageY+ts.Column.Rect.Y);
+					
+						Rectangle n=drawRect;
+						drawRect.Y+=drawRect.Height-3;
+						drawRect.Height=3;
+						n.Height=3;
+						if (drawRect.Contains(X,Y))
+						{
+							dragType=DragType.dtSizeS;
+							return true;
+						}
+						if (n.Contains(X,Y))
+						{
+							dragType=DragType.dtSizeN;
+							return true;
+						}
+						return false;
+					}
+					else
+						return false;
+				}
+				else
+					return false;
+			}
+			catch (Exception ex)
+			{
+				this.HandleError(ex);
+				return false;
+			}
+		}
 	}
 }

@@ -921,5 +921,92 @@ namespace OPUS.UI.Scheduler
 			}
 		}
 		#endregion
+
+		/// <summary>
+		/// Receive first TimeSlot in x,y coordinates
+		/// </summary>
+		/// <param name="x"></param>
+		/// <param name="y"></param>
+		/// <param name="includePreblock">return preblock if no timeslot found in x,y</param>
+        /// <param name="selectInSchedulerView">check if SchedulerView is in set to ServiceRequestView, if so, make sure we find right booking for SR</param>
+		/// <returns></returns>
+		private TimeSlot GetTimeSlotFromXY(int x, int y, bool includePreblock, bool selectInSchedulerView = false)
+		{
+			TimeSlot selTimeSlot = null;
+
+			Cell cell = this.GetCellFromCordinats(x, y, true);
+			int col = cell.Col;
+            OPUS.Main.eSchedulerView schedulerView = OPUS.Main.eSchedulerView.vmNormal;
+
+
+            // The view mode is read only when the parent is an frmScheduler. Otherwise it stays
+            // normal.
+            if (((object)this.ParentForm).GetType() == typeof(frmScheduler))
+                schedulerView = ((frmScheduler)this.ParentForm).SchedulerView;
+
+            // In service request view only non-deleted bookings with ActorID 0 are hit. If none is
+            // hit, the preblock is returned even when includePreblock is false.
+            if(selectInSchedulerView && schedulerView == OPUS.Main.eSchedulerView.vmServiceRequest)
+            {
+                if (col < this._columns.Count && col >= 0)
+                {
+                    foreach (TimeSlot _tmpTimeSlot in _columns[col].Timeslots)
+                    {
+                        TimeSlot _timeSlot = (_tmpTimeSlot);
+                        Rectangle tmpRect = GetRectangleFromTimeSlot(_timeSlot, _columns[col].Rect.X, -this.ImageY + _columns[col].Rect.Y);
+
+                        if (tmpRect.Contains(x, y))
+                        {
+                            // Make sure tmpTimeSlot is a booking and not a workinghour
+                            if (_tmpTimeSlot.GetType() == typeof(Booking))
+                            {
+                                Booking _booking = (Booking)_tmpTimeSlot;
+                                int actorId = _booking.Patient.ActorID;
+                                bool isDeleted = _booking.Deleted;
+
+                                if (actorId == 0 && !isDeleted)
+                                {
+                                    return _tmpTimeSlot;
+                                }
+                            }
+                        }
+                    }
+                }
+                return GetPreBlockFromXY(x, y);
+            }
+            else if (col < this._columns.Count && col >= 0)
+			{
+				foreach (TimeSlot _timeSlot in _columns[col].Timeslots)
+				{
+					Rectangle tmpRect = GetRectangleFromTimeSlot(_timeSlot, _columns[col].Rect.X, -this.ImageY + _columns[col].Rect.Y);
+					if (tmpRect.Contains(x, y))
+					{
+							// A non-deleted booking returns at once. Deleted bookings and other
+							// slots are kept only as fallbacks, the last one hit winning.
+							if (_timeSlot.GetType() == typeof(Booking))
+							{
+								if (!((Booking)_timeSlot).Deleted)
+								{
+									return _timeSlot;
+								}
+								else
+								{
+									selTimeSlot = _timeSlot;
+								}
+							}
+							else
+							{
+								selTimeSlot = _timeSlot;
+							}
+					}
+				}
+            }
+            // Preblocks are consulted only when no timeslot at all was hit.
+            if (selTimeSlot == null & includePreblock == true)
+            {
+                selTimeSlot = this.GetPreBlockFromXY(x, y);
+            }
+			return selTimeSlot;
+		}
 	}
 }
