@@ -197,7 +197,9 @@ namespace OPUS.UI.General
         rptFKassasamling = GatheredInvoice,
         // 007's epicrises, Kela forms and NAV forms (and 049's dental examination) print as a plain report with it: the
         // Standard profile (7000) that every other report uses.
-        Report = Standard
+        Report = Standard,
+		// 055's frmScheduler prints the appointment card under this name.
+		AppointmentCard = AppmtCard
 	}
 
 	/// <summary>

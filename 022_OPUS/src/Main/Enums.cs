@@ -284,7 +284,11 @@ namespace OPUS.Main
         // 007's frmPasientStat (Frontdesk: employee by the item's data) and frm_rptTekster (HMS: texts by pubCID) ask
         // these minor types; no value in the first commit: new bits.
         Frontdesk = 524288,
-        HMS = 1048576
+        HMS = 1048576,
+        // 055's frmToday shows the clinical view of today's list in this minor type; stands nowhere: new bit.
+        Clinical = 2097152,
+        // 055's frmScheduler loads company-specific report texts in the Danish Dalnovik build; stands nowhere: new bit.
+        Dalnovik = 4194304
     }
 
     [Serializable]
@@ -489,7 +493,9 @@ namespace OPUS.Main
         // 007's frmOpJour asks Apply of its OK button and ChkNewGraphics of its new-graphics box: changing the
         // options, the right to modify (every bit of the short is taken).
         Apply = Modify,
-        ChkNewGraphics = Modify
+        ChkNewGraphics = Modify,
+        // 055's frmScheduler: the right to send SMS/e-mail reminders, an executing right.
+        SendAccess = Execute
     }
 
     [Serializable]
