@@ -288,6 +288,66 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class StatisticalVisitRequest3TypeTreatment {
+        private string itemidField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string diagnosisField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("tooth")]
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("position")]
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("diagnosis")]
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]

@@ -1608,3 +1608,63 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     }
 }
 
+namespace OPUS.DataAccess.Dental.TandenV8 {
+    // from DataAccess/Dental/TandenV5/dentalWEbServices.cs (OPUS TandenV6)
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType {
+        
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+}
+
+namespace OPUS.DataAccess.Dental.TandenV8 {
+    // from DataAccess/Dental/TandenV5/dentalWEbServices.cs (OPUS TandenV6)
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType3 {
+        
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+}
+
+namespace OPUS.DataAccess.Dental.TandenV8 {
+    // from DataAccess/Dental/TandenV5/dentalWEbServices.cs (OPUS TandenV6)
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType4 {
+        
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+}
+
+namespace OPUS.DataAccess.Dental.TandenV8 {
+    // from DataAccess/Dental/TandenV5/dentalWEbServices.cs (OPUS TandenV6)
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
+    [System.Serializable()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden", IncludeInSchema=false)]
+    public enum ItemChoiceType7 {
+        
+        [System.Xml.Serialization.XmlEnumAttribute("foreign-identity-number")]
+        foreignidentitynumber,
+        
+        [System.Xml.Serialization.XmlEnumAttribute("social-security-number")]
+        socialsecuritynumber,
+    }
+}
+

@@ -57,6 +57,42 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class CheckPatientRequest7Type : RequestType {
+        private object ItemField;
+        
+        private string clinicidField;
+        
+        private ValidRequestJustificationType validrequestjustificationField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity", typeof(ForeignIdentityType)), System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        public object Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("valid-request-justification")]
+        public ValidRequestJustificationType validrequestjustification {
+            get {
+                return this.validrequestjustificationField;
+            }
+            set {
+                this.validrequestjustificationField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -64,6 +100,66 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class CheckPatientResponse7Type : CheckPatientResponseBaseType {
+        private HighCostDetails2Type highcostdetailsField;
+        
+        private string stbamountavailableField;
+        
+        private CheckPatientResponse6TypePreassessmentstb preassessmentstbField;
+        
+        private SubscriptionShow3Type subscriptionField;
+        
+        private CommentaryType[] commentaryField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("high-cost-details")]
+        public HighCostDetails2Type highcostdetails {
+            get {
+                return this.highcostdetailsField;
+            }
+            set {
+                this.highcostdetailsField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-amount-available", DataType="nonNegativeInteger")]
+        public string stbamountavailable {
+            get {
+                return this.stbamountavailableField;
+            }
+            set {
+                this.stbamountavailableField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("pre-assessment-stb")]
+        public CheckPatientResponse6TypePreassessmentstb preassessmentstb {
+            get {
+                return this.preassessmentstbField;
+            }
+            set {
+                this.preassessmentstbField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("subscription")]
+        public SubscriptionShow3Type subscription {
+            get {
+                return this.subscriptionField;
+            }
+            set {
+                this.subscriptionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("commentary")]
+        public CommentaryType[] commentary {
+            get {
+                return this.commentaryField;
+            }
+            set {
+                this.commentaryField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -190,6 +286,30 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class GetMessageRequestType : RequestType {
+        private string clinicidField;
+        
+        private string messagerequestidField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("message-request-id")]
+        public string messagerequestid {
+            get {
+                return this.messagerequestidField;
+            }
+            set {
+                this.messagerequestidField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -226,6 +346,78 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class PreAssessmentClaimRequest5Type : RequestType {
+        private string externalidField;
+        
+        private object ItemField;
+        
+        private string clinicidField;
+        
+        private string dentistidField;
+        
+        private string reasonField;
+        
+        private PreAssessmentClaimRequest5TypeTreatment[] treatmentField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity", typeof(ForeignIdentityType)), System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        public object Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("reason")]
+        public string reason {
+            get {
+                return this.reasonField;
+            }
+            set {
+                this.reasonField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public PreAssessmentClaimRequest5TypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -240,6 +432,54 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class PreAssessmentSTBRequest4Type : RequestType {
+        private string externalidField;
+        
+        private object ItemField;
+        
+        private string clinicidField;
+        
+        private string stbcauseField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity", typeof(ForeignIdentityType)), System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        public object Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-cause", DataType="positiveInteger")]
+        public string stbcause {
+            get {
+                return this.stbcauseField;
+            }
+            set {
+                this.stbcauseField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -359,6 +599,66 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class StatisticalVisitRequest3TypeTreatment {
+        private string itemidField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string diagnosisField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("tooth")]
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("position")]
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("diagnosis")]
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -366,6 +666,162 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class SubmitClaimRequest6Type : RequestType {
+        private string externalidField;
+        
+        private object ItemField;
+        
+        private string clinicidField;
+        
+        private string claimidField;
+        
+        private string dentistidField;
+        
+        private System.DateTime dateField;
+        
+        private bool highcostresetField;
+        
+        private string latesendingreasonField;
+        
+        private ATBUsageType2 atbusageField;
+        
+        private SubmitClaimRequest6TypeStbusage stbusageField;
+        
+        private bool temporarilydisregardsubscriptionField;
+        
+        private bool temporarilydisregardsubscriptionSpecifiedField;
+        
+        private SubmitClaimRequest6TypeTreatment[] treatmentField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity", typeof(ForeignIdentityType)), System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        public object Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("claim-id")]
+        public string claimid {
+            get {
+                return this.claimidField;
+            }
+            set {
+                this.claimidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("date", DataType="date")]
+        public System.DateTime date {
+            get {
+                return this.dateField;
+            }
+            set {
+                this.dateField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("high-cost-reset")]
+        public bool highcostreset {
+            get {
+                return this.highcostresetField;
+            }
+            set {
+                this.highcostresetField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("late-sending-reason")]
+        public string latesendingreason {
+            get {
+                return this.latesendingreasonField;
+            }
+            set {
+                this.latesendingreasonField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("atb-usage")]
+        public ATBUsageType2 atbusage {
+            get {
+                return this.atbusageField;
+            }
+            set {
+                this.atbusageField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-usage")]
+        public SubmitClaimRequest6TypeStbusage stbusage {
+            get {
+                return this.stbusageField;
+            }
+            set {
+                this.stbusageField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("temporarily-disregard-subscription")]
+        public bool temporarilydisregardsubscription {
+            get {
+                return this.temporarilydisregardsubscriptionField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool temporarilydisregardsubscriptionSpecified {
+            get {
+                return this.temporarilydisregardsubscriptionSpecifiedField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionSpecifiedField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public SubmitClaimRequest6TypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -373,6 +829,78 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class SubscriptionDentalCareNotificationRequest5Type : RequestType {
+        private string externalidField;
+        
+        private object ItemField;
+        
+        private string clinicidField;
+        
+        private object Item1Field;
+        
+        private ATBUsageType2 atbusageField;
+        
+        private string stbcauseField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity", typeof(ForeignIdentityType)), System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        public object Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("contract-payment", typeof(SubscriptionPayment4Type)), System.Xml.Serialization.XmlElementAttribute("modify-contract", typeof(SubscriptionDefinition4Type)), System.Xml.Serialization.XmlElementAttribute("new-contract", typeof(SubscriptionDefinition2Type))]
+        public object Item1 {
+            get {
+                return this.Item1Field;
+            }
+            set {
+                this.Item1Field = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("atb-usage")]
+        public ATBUsageType2 atbusage {
+            get {
+                return this.atbusageField;
+            }
+            set {
+                this.atbusageField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-cause", DataType="positiveInteger")]
+        public string stbcause {
+            get {
+                return this.stbcauseField;
+            }
+            set {
+                this.stbcauseField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -394,6 +922,162 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class ValidateClaimRequest6Type : RequestType {
+        private string externalidField;
+        
+        private object ItemField;
+        
+        private string clinicidField;
+        
+        private string claimidField;
+        
+        private string dentistidField;
+        
+        private System.DateTime dateField;
+        
+        private bool highcostresetField;
+        
+        private string latesendingreasonField;
+        
+        private ATBUsageType2 atbusageField;
+        
+        private ValidateClaimRequest6TypeStbusage stbusageField;
+        
+        private bool temporarilydisregardsubscriptionField;
+        
+        private bool temporarilydisregardsubscriptionSpecifiedField;
+        
+        private ValidateClaimRequest6TypeTreatment[] treatmentField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity", typeof(ForeignIdentityType)), System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string))]
+        public object Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("claim-id")]
+        public string claimid {
+            get {
+                return this.claimidField;
+            }
+            set {
+                this.claimidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("date", DataType="date")]
+        public System.DateTime date {
+            get {
+                return this.dateField;
+            }
+            set {
+                this.dateField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("high-cost-reset")]
+        public bool highcostreset {
+            get {
+                return this.highcostresetField;
+            }
+            set {
+                this.highcostresetField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("late-sending-reason")]
+        public string latesendingreason {
+            get {
+                return this.latesendingreasonField;
+            }
+            set {
+                this.latesendingreasonField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("atb-usage")]
+        public ATBUsageType2 atbusage {
+            get {
+                return this.atbusageField;
+            }
+            set {
+                this.atbusageField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-usage")]
+        public ValidateClaimRequest6TypeStbusage stbusage {
+            get {
+                return this.stbusageField;
+            }
+            set {
+                this.stbusageField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("temporarily-disregard-subscription")]
+        public bool temporarilydisregardsubscription {
+            get {
+                return this.temporarilydisregardsubscriptionField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool temporarilydisregardsubscriptionSpecified {
+            get {
+                return this.temporarilydisregardsubscriptionSpecifiedField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionSpecifiedField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public ValidateClaimRequest6TypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -408,5 +1092,423 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class ValidateClaimResponse6Type : ResponseType {
+        private decimal claimamountField;
+        
+        private ValidateClaimItemResult6Type[] itemresultField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("claim-amount")]
+        public decimal claimamount {
+            get {
+                return this.claimamountField;
+            }
+            set {
+                this.claimamountField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("item-result")]
+        public ValidateClaimItemResult6Type[] itemresult {
+            get {
+                return this.itemresultField;
+            }
+            set {
+                this.itemresultField = value;
+            }
+        }
+
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ForeignIdentityType {
+        private System.DateTime birthdateField;
+        
+        private string countryField;
+        
+        private string identitynumberField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("birth-date", DataType="date")]
+        public System.DateTime birthdate {
+            get {
+                return this.birthdateField;
+            }
+            set {
+                this.birthdateField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("country")]
+        public string country {
+            get {
+                return this.countryField;
+            }
+            set {
+                this.countryField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("identity-number")]
+        public string identitynumber {
+            get {
+                return this.identitynumberField;
+            }
+            set {
+                this.identitynumberField = value;
+            }
+        }
+
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum ValidRequestJustificationType {
+        
+        X,
+    }
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class PreAssessmentClaimRequest5TypeTreatment {
+        private string itemidField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string diagnosisField;
+        
+        private string priceField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("tooth")]
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("position")]
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("diagnosis")]
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class SubmitClaimRequest6TypeStbusage {
+        private string stbamountclaimedField;
+        
+        private string stbcauseField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-amount-claimed", DataType="nonNegativeInteger")]
+        public string stbamountclaimed {
+            get {
+                return this.stbamountclaimedField;
+            }
+            set {
+                this.stbamountclaimedField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-cause", DataType="positiveInteger")]
+        public string stbcause {
+            get {
+                return this.stbcauseField;
+            }
+            set {
+                this.stbcauseField = value;
+            }
+        }
+
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class SubmitClaimRequest6TypeTreatment {
+        private bool referralField;
+        
+        private bool referralSpecifiedField;
+        private string itemidField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string diagnosisField;
+        
+        private string priceField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("tooth")]
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("position")]
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("diagnosis")]
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("referral")]
+        public bool referral {
+            get {
+                return this.referralField;
+            }
+            set {
+                this.referralField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool referralSpecified {
+            get {
+                return this.referralSpecifiedField;
+            }
+            set {
+                this.referralSpecifiedField = value;
+            }
+        }
+
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ValidateClaimRequest6TypeStbusage {
+        private string stbamountclaimedField;
+        
+        private string stbcauseField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-amount-claimed", DataType="nonNegativeInteger")]
+        public string stbamountclaimed {
+            get {
+                return this.stbamountclaimedField;
+            }
+            set {
+                this.stbamountclaimedField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-cause", DataType="positiveInteger")]
+        public string stbcause {
+            get {
+                return this.stbcauseField;
+            }
+            set {
+                this.stbcauseField = value;
+            }
+        }
+
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ValidateClaimRequest6TypeTreatment {
+        private bool referralField;
+        
+        private bool referralSpecifiedField;
+        private string itemidField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string diagnosisField;
+        
+        private string priceField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("tooth")]
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("position")]
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("diagnosis")]
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("referral")]
+        public bool referral {
+            get {
+                return this.referralField;
+            }
+            set {
+                this.referralField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool referralSpecified {
+            get {
+                return this.referralSpecifiedField;
+            }
+            set {
+                this.referralSpecifiedField = value;
+            }
+        }
+
     }
 }
