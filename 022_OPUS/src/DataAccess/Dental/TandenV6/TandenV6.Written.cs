@@ -119,6 +119,174 @@ namespace OPUS.DataAccess.Dental.TandenV6 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class FullClaimRequest4Type : RequestType {
+        private string externalidField;
+        
+        private string ItemField;
+        
+        private ItemChoiceType2 ItemElementNameField;
+        
+        private string clinicidField;
+        
+        private string claimidField;
+        
+        private string dentistidField;
+        
+        private System.DateTime dateField;
+        
+        private bool highcostresetField;
+        
+        private string latesendingreasonField;
+        
+        private ATBUsageType2 atbusageField;
+        
+        private FullClaimRequest4TypeStbusage stbusageField;
+        
+        private bool temporarilydisregardsubscriptionField;
+        
+        private bool temporarilydisregardsubscriptionSpecifiedField;
+        
+        private FullClaimRequest4TypeTreatment[] treatmentField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("external-id")]
+        public string externalid {
+            get {
+                return this.externalidField;
+            }
+            set {
+                this.externalidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("foreign-identity-number", typeof(string)), System.Xml.Serialization.XmlElementAttribute("social-security-number", typeof(string)), System.Xml.Serialization.XmlChoiceIdentifierAttribute("ItemElementName")]
+        public string Item {
+            get {
+                return this.ItemField;
+            }
+            set {
+                this.ItemField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public ItemChoiceType2 ItemElementName {
+            get {
+                return this.ItemElementNameField;
+            }
+            set {
+                this.ItemElementNameField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("claim-id")]
+        public string claimid {
+            get {
+                return this.claimidField;
+            }
+            set {
+                this.claimidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("dentist-id")]
+        public string dentistid {
+            get {
+                return this.dentistidField;
+            }
+            set {
+                this.dentistidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("date", DataType="date")]
+        public System.DateTime date {
+            get {
+                return this.dateField;
+            }
+            set {
+                this.dateField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("high-cost-reset")]
+        public bool highcostreset {
+            get {
+                return this.highcostresetField;
+            }
+            set {
+                this.highcostresetField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("late-sending-reason")]
+        public string latesendingreason {
+            get {
+                return this.latesendingreasonField;
+            }
+            set {
+                this.latesendingreasonField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("atb-usage")]
+        public ATBUsageType2 atbusage {
+            get {
+                return this.atbusageField;
+            }
+            set {
+                this.atbusageField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-usage")]
+        public FullClaimRequest4TypeStbusage stbusage {
+            get {
+                return this.stbusageField;
+            }
+            set {
+                this.stbusageField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("temporarily-disregard-subscription")]
+        public bool temporarilydisregardsubscription {
+            get {
+                return this.temporarilydisregardsubscriptionField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool temporarilydisregardsubscriptionSpecified {
+            get {
+                return this.temporarilydisregardsubscriptionSpecifiedField;
+            }
+            set {
+                this.temporarilydisregardsubscriptionSpecifiedField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public FullClaimRequest4TypeTreatment[] treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -126,6 +294,30 @@ namespace OPUS.DataAccess.Dental.TandenV6 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class GetMessageRequestType : RequestType {
+        private string clinicidField;
+        
+        private string messagerequestidField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("clinic-id", DataType="positiveInteger")]
+        public string clinicid {
+            get {
+                return this.clinicidField;
+            }
+            set {
+                this.clinicidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("message-request-id")]
+        public string messagerequestid {
+            get {
+                return this.messagerequestidField;
+            }
+            set {
+                this.messagerequestidField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
@@ -333,5 +525,137 @@ namespace OPUS.DataAccess.Dental.TandenV6 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class TreatmentCombination4Type {
+    }
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class FullClaimRequest4TypeStbusage {
+        private string stbamountclaimedField;
+        
+        private string stbcauseField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-amount-claimed", DataType="nonNegativeInteger")]
+        public string stbamountclaimed {
+            get {
+                return this.stbamountclaimedField;
+            }
+            set {
+                this.stbamountclaimedField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("stb-cause", DataType="positiveInteger")]
+        public string stbcause {
+            get {
+                return this.stbcauseField;
+            }
+            set {
+                this.stbcauseField = value;
+            }
+        }
+
+    }
+
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class FullClaimRequest4TypeTreatment {
+        private bool referralField;
+        
+        private bool referralSpecifiedField;
+        private string itemidField;
+        
+        private string treatmentField;
+        
+        private string toothField;
+        
+        private string positionField;
+        
+        private string diagnosisField;
+        
+        private string priceField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("item-id", DataType="positiveInteger")]
+        public string itemid {
+            get {
+                return this.itemidField;
+            }
+            set {
+                this.itemidField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment")]
+        public string treatment {
+            get {
+                return this.treatmentField;
+            }
+            set {
+                this.treatmentField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("tooth")]
+        public string tooth {
+            get {
+                return this.toothField;
+            }
+            set {
+                this.toothField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("position")]
+        public string position {
+            get {
+                return this.positionField;
+            }
+            set {
+                this.positionField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("diagnosis")]
+        public string diagnosis {
+            get {
+                return this.diagnosisField;
+            }
+            set {
+                this.diagnosisField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("price", DataType="nonNegativeInteger")]
+        public string price {
+            get {
+                return this.priceField;
+            }
+            set {
+                this.priceField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("referral")]
+        public bool referral {
+            get {
+                return this.referralField;
+            }
+            set {
+                this.referralField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlIgnoreAttribute()]
+        public bool referralSpecified {
+            get {
+                return this.referralSpecifiedField;
+            }
+            set {
+                this.referralSpecifiedField = value;
+            }
+        }
+
     }
 }

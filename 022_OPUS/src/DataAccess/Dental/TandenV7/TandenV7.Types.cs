@@ -731,7 +731,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
 }
 
 namespace OPUS.DataAccess.Dental.TandenV7 {
-    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6)
+    // from DataAccess/Dental/TandenV6/OPUS.DataAccess.Dental.TandenV6.cs (OPUS TandenV6); its choice enum named as this version's callers name it (ItemChoiceType6)
     [System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.3038")]
     [System.SerializableAttribute()]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -743,7 +743,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
         
         private string itemField;
         
-        private ItemChoiceType5 itemElementNameField;
+        private ItemChoiceType6 itemElementNameField;
         
         private string clinicidField;
         
@@ -776,7 +776,7 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
         }
         
         [System.Xml.Serialization.XmlIgnoreAttribute()]
-        public ItemChoiceType5 ItemElementName {
+        public ItemChoiceType6 ItemElementName {
             get {
                 return this.itemElementNameField;
             }
@@ -1690,6 +1690,14 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
         
         [System.Xml.Serialization.XmlEnumAttribute("Reverse Claim v2")]
         ReverseClaimv2,
+        
+        // written: the V7 calls of the facade name it; XML name in the form of the others
+        [System.Xml.Serialization.XmlEnumAttribute("Submit Claim v5")]
+        SubmitClaimv5,
+        
+        // written: the V7 calls of the facade name it; XML name in the form of the others
+        [System.Xml.Serialization.XmlEnumAttribute("Validate Claim v5")]
+        ValidateClaimv5,
     }
 }
 

@@ -1085,6 +1085,30 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class ValidateClaimResponse5Type : ResponseType {
+        private decimal claimamountField;
+        
+        private ValidateClaimItemResult5Type[] itemresultField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("claim-amount")]
+        public decimal claimamount {
+            get {
+                return this.claimamountField;
+            }
+            set {
+                this.claimamountField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("item-result")]
+        public ValidateClaimItemResult5Type[] itemresult {
+            get {
+                return this.itemresultField;
+            }
+            set {
+                this.itemresultField = value;
+            }
+        }
+
     }
 
     [System.SerializableAttribute()]
