@@ -523,6 +523,7 @@ namespace OPUS.Main
         }
 
 
+
         // waits for: The name 'SetRecall' does not exist in the current context
         private void OpusGlobal_PatientRecallRefreshed(object sender, System.EventArgs e)
         {
@@ -558,7 +559,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenBookRecall' and no accessible extension method 'OpenBookRecall' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenBookRecall' and no accessible extension method 'OpenBookRecall' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         /// <summary>
         /// Opens booking form
         /// </summary>
@@ -576,7 +577,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008List' and no accessible extension method 'OpenTVR2008List' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008List' and no accessible extension method 'OpenTVR2008List' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_OpenSeTVR2008List(object sender, OpenTVR008ListEventArgs e)
         {
             try
@@ -589,7 +590,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeTVR2008ToothPosition' and no accessible extension method 'OpenSeTVR2008ToothPosition' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeTVR2008ToothPosition' and no accessible extension method 'OpenSeTVR2008ToothPosition' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private System.Data.DataTable OpusGlobal_OpenSeTVR2008ToothPosition(object sender, OpusSeTVR2008ToothPositionEventArgs e)
         {
             try
@@ -604,7 +605,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeDentalCareContract' and no accessible extension method 'OpenSeDentalCareContract' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeDentalCareContract' and no accessible extension method 'OpenSeDentalCareContract' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private OpusDialogResult OpusGlobal_OpenSeDentalCareContract(object sender)
         {
             try
@@ -619,7 +620,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ValidateRequest' and no accessible extension method 'ValidateRequest' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'ValidateRequest' and no accessible extension method 'ValidateRequest' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private object OpusGlobal_ValidateRequest(object sender, OpusTVR2008ValidateRequestEventArgs e)
         {
             try
@@ -633,7 +634,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification' and no accessible extension method 'OpenSEPaymentSpecification' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification' and no accessible extension method 'OpenSEPaymentSpecification' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_OpenSEPaymentSpecification(object sender,
             OPUS.General.EventWithIntegerEventArgs e)
         {
@@ -647,7 +648,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification' and no accessible extension method 'OpenSEPaymentSpecification' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification' and no accessible extension method 'OpenSEPaymentSpecification' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_OpenSEPaymentSpecificationByGUID(object sender,
             OPUS.General.EventWithGUIDEventArgs e)
         {
@@ -662,7 +663,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'CheckOpenWindow' and no accessible extension method 'CheckOpenWindow' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'CheckOpenWindow' and no accessible extension method 'CheckOpenWindow' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         /// <summary>
         /// Check if window exists and wants to prevent opening of windows 
         /// ex: Conv. in conditions, Encounter in declaration.
@@ -682,7 +683,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008' and no accessible extension method 'OpenTVR2008' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008' and no accessible extension method 'OpenTVR2008' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private DialogResult OpusGlobal_OpenTVR2008(object sender, OpusTVR2008EventArgs e)
         {
             try
@@ -704,7 +705,7 @@ namespace OPUS.Main
             SetCustomerStatus();
         }
 
-        // waits for: the name 'OpenFKPatient' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenFKPatient' and no accessible extension method 'OpenFKPatient' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_OpenSEFKPatient(object sender, OPUS.Global.OpusFormEventArgs e)
         {
             try
@@ -717,7 +718,7 @@ namespace OPUS.Main
             }
         }        
 
-        // waits for: the name 'CheckNecessaryFKParameters' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        // waits for: 'frmOPUS' does not contain a definition for 'CheckNecessaryFKParameters' and no accessible extension method 'CheckNecessaryFKParameters' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_CheckNecessaryFKParameters(object sender, System.EventArgs e)
         {
             try
@@ -730,7 +731,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: the name 'OpenSeTVR2008Conditions' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeTVR2008Conditions' and no accessible extension method 'OpenSeTVR2008Conditions' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
         {
             try
@@ -743,7 +744,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: the name 'OpenCertificateList' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenCertificateList' and no accessible extension method 'OpenCertificateList' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_OpenCertificateList(object sender, EventArgs e)
         {
             try
@@ -756,7 +757,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: the name 'OpenCertificate' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenCertificate' and no accessible extension method 'OpenCertificate' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_OpenCertificate(object sender, EventArgs e)
         {
             try

@@ -893,6 +893,7 @@ namespace OPUS.Main
             this.mnuLakarIntASV6.Size = new System.Drawing.Size(215, 22);
             this.mnuLakarIntASV6.Text = "Läkarintyg A (SV 6)";
             this.mnuLakarIntASV6.Visible = false;
+            this.mnuLakarIntASV6.Click += new System.EventHandler(this.mnuLakarIntASV6_Click);
             // mnuExaminationForm
             this.mnuExaminationForm.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuExaminationFormSv3,

@@ -414,6 +414,7 @@ namespace OPUS.Main
             this.mnuImpressionTrays.Name = "mnuImpressionTrays";
             this.mnuImpressionTrays.Size = new System.Drawing.Size(218, 22);
             this.mnuImpressionTrays.Text = "Impression-Trays";
+            this.mnuImpressionTrays.Click += new System.EventHandler(this.mnuImpressionTrays_Click);
             //
             // mnuLastCheckUps
             //
@@ -632,6 +633,7 @@ namespace OPUS.Main
             mnuRecieptsInvoices.Name = "mnuRecieptsInvoices";
             mnuRecieptsInvoices.Size = new System.Drawing.Size(238, 22);
             mnuRecieptsInvoices.Text = "Receipts/Invoices";
+            mnuRecieptsInvoices.Click += new System.EventHandler(mnuRecieptsInvoices_Click);
             // 
             // mnuRefEpi
             // 
@@ -714,6 +716,7 @@ namespace OPUS.Main
             this.mnuTannlegevakten.Size = new System.Drawing.Size(238, 22);
             this.mnuTannlegevakten.Text = "Tannlegevakten";
             this.mnuTannlegevakten.Visible = false;
+            this.mnuTannlegevakten.Click += new System.EventHandler(mnuTannlegevakten_Click);
 
             //
             // mnuEconomicSchedularStatistics
@@ -813,6 +816,7 @@ namespace OPUS.Main
             this.mnuDenTool.Size = new Size(214, 22);
             this.mnuDenTool.Text = "DenT&ool";
             this.mnuDenTool.Visible = false;
+            this.mnuDenTool.Click += new System.EventHandler(mnuDenTool_Click);
             //
             // mnuDentiGroup2
             //
@@ -950,6 +954,7 @@ namespace OPUS.Main
             this.mnuListOfPriceLists.Name = "mnuListOfPriceLists";
             this.mnuListOfPriceLists.Size = new Size(239, 22);
             this.mnuListOfPriceLists.Text = "List of pricelists";
+            this.mnuListOfPriceLists.Click += new System.EventHandler(this.MenuListOfPriceLists_Click);
             //
             // menuOptAllEmployeesAppointmentbook
             //
@@ -1034,6 +1039,7 @@ namespace OPUS.Main
             this.mnuHourlyRates.Name = "mnuHourlyRates";
             this.mnuHourlyRates.Size = new Size(239, 22);
             this.mnuHourlyRates.Text = "Hourly Rates";
+            this.mnuHourlyRates.Click += new System.EventHandler(mnuHourlyRates_Click);
             //
             // mnuSocialSecurityClaimRate
             //
@@ -1099,6 +1105,7 @@ namespace OPUS.Main
             this.mnuSchools.Size = new Size(239, 22);
             this.mnuSchools.Text = "Schools";
             this.mnuSchools.Visible = false;
+            this.mnuSchools.Click += new System.EventHandler(mnuSchools_Click);
             //
             // mnuRegisterCardFK
             //

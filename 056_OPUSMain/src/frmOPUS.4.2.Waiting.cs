@@ -480,6 +480,7 @@ namespace OPUS.Main
         }
 
 
+
         // waits for: The name 'OpenSESubscription' does not exist in the current context
         private void mnuSubscription_Click(object sender, EventArgs e)
         {
@@ -490,12 +491,6 @@ namespace OPUS.Main
         private void mnuChildrensDentalCare_Click(object sender, EventArgs e)
         {
             OpenChildDentalCare();
-        }
-
-        // waits for: The name 'OpenFiDoctorCertificate' does not exist in the current context
-        private void mnuLakarIntASV6_Click(object sender, EventArgs e)
-        {
-            OpenFiDoctorCertificate();
         }
 
         // waits for: The name 'OpenSetupAllClaimRates' does not exist in the current context
@@ -522,28 +517,10 @@ namespace OPUS.Main
             OpenToolsExportPatOpus();
         }
 
-        // waits for: The name 'OpenToolsDentool' does not exist in the current context
-        private void mnuDenTool_Click(object sender, EventArgs e)
-        {
-            OpenToolsDentool();
-        }
-
         // waits for: The name 'OpenReportsOralHealth' does not exist in the current context
         private void mnuOralHealth_Click(object sender, EventArgs e)
         {
             OpenReportsOralHealth();
-        }
-
-        // waits for: The name 'OpenPatientImpressions' does not exist in the current context
-        private void mnuImpressionTrays_Click(object sender, EventArgs e)
-        {
-            OpenPatientImpressions();
-        }
-
-        // waits for: The name 'OpenSetupAllSchools' does not exist in the current context
-        private void mnuSchools_Click(object sender, EventArgs e)
-        {
-            OpenSetupAllSchools();
         }
 
         // waits for: The name 'OpenSetupAllAuditing' does not exist in the current context
@@ -556,12 +533,6 @@ namespace OPUS.Main
         private void mnuActivityEventLog_Click(object sender, EventArgs e)
         {
             OpenReportsAuditing();
-        }
-
-        // waits for: The name 'OpenReportsInvoicesReceiptsSurvey' does not exist in the current context
-        private void mnuRecieptsInvoices_Click(object sender, EventArgs e)
-        {
-            OpenReportsInvoicesReceiptsSurvey();
         }
 
         // waits for: The name 'OpenWaitingList' does not exist in the current context
@@ -646,7 +617,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: the name 'OpenFKPatient' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        // waits for: 'frmOPUS' does not contain a definition for 'OpenFKPatient' and no accessible extension method 'OpenFKPatient' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void cmdFKPatientInfo_Click(object sender, EventArgs e)
         {
             try

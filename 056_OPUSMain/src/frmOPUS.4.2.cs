@@ -688,6 +688,32 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
+
+        private void mnuRecieptsInvoices_Click(object sender, EventArgs e)
+        {
+            OpenReportsInvoicesReceiptsSurvey();
+        }
+
+        private void mnuSchools_Click(object sender, EventArgs e)
+        {
+            OpenSetupAllSchools();
+        }
+
+        private void mnuImpressionTrays_Click(object sender, EventArgs e)
+        {
+            OpenPatientImpressions();
+        }
+
+        private void mnuDenTool_Click(object sender, EventArgs e)
+        {
+            OpenToolsDentool();
+        }
+
+        private void mnuLakarIntASV6_Click(object sender, EventArgs e)
+        {
+            OpenFiDoctorCertificate();
+        }
+
     }
 
 }

@@ -746,6 +746,7 @@ namespace OPUS.Main
         }
 
 
+
         // waits for: The name 'OpenRecallUpdate' does not exist in the current context
         private string OpusGlobal_OpenRecallUpdate(object sender, OPUS.Global.OpusRecallEventArgs e)
         {

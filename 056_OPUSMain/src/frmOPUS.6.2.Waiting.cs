@@ -445,13 +445,6 @@ namespace OPUS.Main
             frm.Show(this);
         }
 
-        // waits for: The type or namespace name 'frm_BehGrupper' does not exist in the namespace 'OPUS.Original'
-        private void mnuAlveniaTreatmentGroupsToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            OPUS.Original.frm_BehGrupper frmBehGrupp = new OPUS.Original.frm_BehGrupper();
-            frmBehGrupp.ShowDialog();
-        }
-
         // waits for: 'Service' does not contain a definition for 'GetHELFOLinkSettings' and no accessible extension method 'GetHELFOLinkSettings' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Link settings form
@@ -481,23 +474,6 @@ namespace OPUS.Main
                 this.Refresh();
 
                 Form f = ClassicServiceObject.GetGalbemexLinkAppRec();
-
-                if (f != null)
-                    OpenForm(f, true, false, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'Service' does not contain a definition for 'GetTannlegeVaktenForm' and no accessible extension method 'GetTannlegeVaktenForm' accepting a first argument of type 'Service' could be found
-        private void OpenTannlegevakten()
-        {
-            try
-            {
-                this.Refresh();
-                Form f = ClassicServiceObject.GetTannlegeVaktenForm();
 
                 if (f != null)
                     OpenForm(f, true, false, true);
@@ -816,6 +792,7 @@ namespace OPUS.Main
             }
         }
 
+
         // waits for: The name 'OpenExternalService' does not exist in the current context
         /// <summary>
         /// Open external services under ALVENIA
@@ -869,18 +846,6 @@ namespace OPUS.Main
             OpenAlveniaPatientStatus();
         }
 
-        // waits for: The name 'OpenTannlegevakten' does not exist in the current context
-        private void mnuTannlegevakten_Click(object sender, EventArgs e)
-        {
-            OpenTannlegevakten();
-        }
-
-        // waits for: The name 'OpenTannlegevakten' does not exist in the current context
-        private void mnuTannlegevakt_Click(object sender, EventArgs e)
-        {
-            OpenTannlegevakten();
-        }
-
         // waits for: The name 'OpenSFMNotification' does not exist in the current context
         /// <summary>
         /// Open SFM notifications.
@@ -890,7 +855,7 @@ namespace OPUS.Main
             OpenSFMNotification();
         }
 
-        // waits for: the name 'OpenPreDefDentalContract' does not exist (moved to frmOPUS.Menu.Waiting.cs: 018's UISeTVR2008 lacks the member it calls)
+        // waits for: The name 'OpenPreDefDentalContract' does not exist in the current context
         private void mnuPreDefDentalContract_Click(object sender, EventArgs e)
         {
             OpenPreDefDentalContract(sender, e);

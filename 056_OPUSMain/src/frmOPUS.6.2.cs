@@ -257,5 +257,37 @@ namespace OPUS.Main
 
         #endregion
 
+
+        private void mnuTannlegevakt_Click(object sender, EventArgs e)
+        {
+            OpenTannlegevakten();
+        }
+
+        private void mnuTannlegevakten_Click(object sender, EventArgs e)
+        {
+            OpenTannlegevakten();
+        }
+
+        private void OpenTannlegevakten()
+        {
+            try
+            {
+                this.Refresh();
+                Form f = ClassicServiceObject.GetTannlegeVaktenForm();
+
+                if (f != null)
+                    OpenForm(f, true, false, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuAlveniaTreatmentGroupsToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            OPUS.Original.frm_BehGrupper frmBehGrupp = new OPUS.Original.frm_BehGrupper();
+            frmBehGrupp.ShowDialog();
+        }
     }
 }

@@ -331,19 +331,6 @@ namespace OPUS.Main
                                                                    auditEventName, AuditSeverity.Info, comment));
         }
 
-        // waits for: The type or namespace name 'Journal' could not be found
-        /// <summary>
-        /// The dental record is refreshed only when a Journal form is open.
-        /// </summary>
-        private void pollerController_RecordsAdded(object sender, EventArgs e)
-        {
-            Form frmJournal = GetOpenedForm(typeof(Journal));
-            if (frmJournal != null)
-            {
-                UpdateJournal();
-            }
-        }
-
         // waits for: The name 'OpenDentalRecord' does not exist in the current context
         /// <summary>
         /// Moves the work to the form's thread. Exceptions from OpenDentalRecord are shown in a
@@ -696,6 +683,20 @@ namespace OPUS.Main
             _autoReadTimer.Start();
         }
 
+
+
+        // waits for: The name 'UpdateJournal' does not exist in the current context
+        /// <summary>
+        /// The dental record is refreshed only when a Journal form is open.
+        /// </summary>
+        private void pollerController_RecordsAdded(object sender, EventArgs e)
+        {
+            Form frmJournal = GetOpenedForm(typeof(Journal));
+            if (frmJournal != null)
+            {
+                UpdateJournal();
+            }
+        }
 
         // waits for: The name 'EreceptNorwayStartInbox' does not exist in the current context
         private void mnuEreceptNorwayStartInbox_Click(object sender, EventArgs e)

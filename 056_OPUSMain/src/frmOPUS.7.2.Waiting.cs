@@ -82,24 +82,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetReportTextsForm' and no accessible extension method 'GetReportTextsForm' accepting a first argument of type 'Service' could be found
-        private void mnuPrintoutTextsPerBusiness_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                                var form = ClassicServiceObject.GetReportTextsForm(OpusGlobal.Instance().ActiveBusinessHandler.Data.BLID);
-                // A null form means there is nothing to open.
-                if (form != null)
-                {
-                    OpenForm(form, false, false, true, false);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'ModelListType' does not contain a definition for 'PreblockModel'
         private void OpenPredefinedPreblock()
         {
@@ -483,6 +465,7 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
 
 
         // waits for: The name 'OpenPredefinedPreblock' does not exist in the current context

@@ -338,5 +338,22 @@ namespace OPUS.Main
         }
         #endregion
 
+
+        private void mnuPrintoutTextsPerBusiness_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                                var form = ClassicServiceObject.GetReportTextsForm(OpusGlobal.Instance().ActiveBusinessHandler.Data.BLID);
+                // A null form means there is nothing to open.
+                if (form != null)
+                {
+                    OpenForm(form, false, false, true, false);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -103,8 +103,6 @@ namespace OPUS.Main
             this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // line 924
             this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
-            // line 942
-            this.mnuLakarIntASV6.Click += new System.EventHandler(this.mnuLakarIntASV6_Click);
             // line 964
             this.mnuCostEstimate.Click += new System.EventHandler(this.mnuCostEstimate_Click);
             // line 969
@@ -220,8 +218,6 @@ namespace OPUS.Main
             this.mnuAppointments.Click += new System.EventHandler(this.mnuAppointments_Click);
             // line 462
             this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
-            // line 469
-            this.mnuImpressionTrays.Click += new System.EventHandler(this.mnuImpressionTrays_Click);
             // line 483
             this.mnuNotes.Click += new System.EventHandler(this.mnuNotes_Click);
             // line 490
@@ -268,8 +264,6 @@ namespace OPUS.Main
             mnuSubscription.Click += new System.EventHandler(mnuSubscription_Click);
             // line 704
             mnuChildrensDentalCare.Click += new System.EventHandler(mnuChildrensDentalCare_Click);
-            // line 711
-            mnuRecieptsInvoices.Click += new System.EventHandler(mnuRecieptsInvoices_Click);
             // line 718
             mnuRefEpi.Click += new System.EventHandler(mnuRefEpi_Click);
             // line 732
@@ -284,8 +278,6 @@ namespace OPUS.Main
             mnuRecieved.Click += new System.EventHandler(this.mnuRecieved_Click);
             // line 792
             this.hELFOApplikasjonskvitteringerToolStripMenuItem.Click += new System.EventHandler(hELFOApplikasjonskvitteringerToolStripMenuItem_Click);
-            // line 801
-            this.mnuTannlegevakten.Click += new System.EventHandler(mnuTannlegevakten_Click);
             // line 825
             this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
             // line 836
@@ -304,8 +296,6 @@ namespace OPUS.Main
             this.mnuPatient.Click += new System.EventHandler(mnuPatient_Click);
             // line 894
             this.mnuDigitalImaging.Click += new System.EventHandler(mnuDigitalImaging_Click);
-            // line 910
-            this.mnuDenTool.Click += new System.EventHandler(mnuDenTool_Click);
             // line 918
             this.mnuDentiGroup2.Click += new System.EventHandler(mnuDentiGroup2_Click);
             // line 926
@@ -332,8 +322,6 @@ namespace OPUS.Main
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
             // line 1054
             this.mnuPricelist.Click += new System.EventHandler(mnuPricelist_Click);
-            // line 1061
-            this.mnuListOfPriceLists.Click += new System.EventHandler(this.MenuListOfPriceLists_Click);
             // line 1076
             this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
             // line 1083
@@ -350,8 +338,6 @@ namespace OPUS.Main
             this.mnuBookingCategory.Click += new System.EventHandler(mnuBookingCategory_Click);
             // line 1147
             this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
-            // line 1154
-            this.mnuHourlyRates.Click += new System.EventHandler(mnuHourlyRates_Click);
             // line 1162
             this.mnuSocialSecurityClaimRate.Click += new System.EventHandler(mnuSocialSecurityClaimRate_Click);
             // line 1170
@@ -370,8 +356,6 @@ namespace OPUS.Main
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             // line 1221
             this.galbemexSamhandlingLinkToolStripMenuItem.Click += new System.EventHandler(this.galbemexSamhandlingLinkToolStripMenuItem_Click);
-            // line 1229
-            this.mnuSchools.Click += new System.EventHandler(mnuSchools_Click);
             // line 1253
             this.mnuActivityAuditing.Click += new System.EventHandler(mnuActivityAuditing_Click);
             // line 1260

@@ -68,27 +68,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetCfgSkoleKretsForm' and no accessible extension method 'GetCfgSkoleKretsForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuSetupAllSchools</c> control.
-        /// </summary>
-        private void OpenSetupAllSchools()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetCfgSkoleKretsForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'Service' does not contain a definition for 'OpenAuditAdminDB' and no accessible extension method 'OpenAuditAdminDB' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuSetupAllAuditing</c>
@@ -248,46 +227,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetCfgTimepriser' and no accessible extension method 'GetCfgTimepriser' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuSetupAllHourlyRates</c>
-        /// control.
-        /// </summary>
-        private void OpenSetupAllHourlyRates()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetCfgTimepriser();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'Service' does not contain a definition for 'OpenDentool' and no accessible extension method 'OpenDentool' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuToolsDentool</c> control.
-        /// </summary>
-        private void OpenToolsDentool()
-        {
-            try
-            {
-                this.Refresh();
-
-                ClassicServiceObject.OpenDentool();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmImport' could not be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuToolsImportPatPopulationRegister</c> control.
@@ -364,27 +303,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetPatientSurveyForm' and no accessible extension method 'GetPatientSurveyForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuReportsInvoicesReceiptsSurvey</c> control.
-        /// </summary>
-        private void OpenReportsInvoicesReceiptsSurvey()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetPatientSurveyForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, true, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'Service' does not contain a definition for 'OpenQueryAdminDB' and no accessible extension method 'OpenQueryAdminDB' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuReportsAuditing</c> control.
@@ -404,28 +322,6 @@ namespace OPUS.Main
                 else
                 {
                     ClassicServiceObject.OpenQueryAdminDB();
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'Service' does not contain a definition for 'GetAvtrykkForm' and no accessible extension method 'GetAvtrykkForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuPatientsImpressions</c>
-        /// control.
-        /// </summary>
-        private void OpenPatientImpressions()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetAvtrykkForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
                 }
             }
             catch (Exception ex)
@@ -544,29 +440,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetTreatmentGroupsForm' and no accessible extension method 'GetTreatmentGroupsForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuPatientsTreatmentGroups</c>
-        /// control.
-        /// </summary>
-        private void OpenTreatmentGroups()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetTreatmentGroupsForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-
-        }
-
         // waits for: 'Service' does not contain a definition for 'GetSESubscriptionForm' and no accessible extension method 'GetSESubscriptionForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuDentalCareSubs</c> control.
@@ -601,37 +474,6 @@ namespace OPUS.Main
                 if (newForm != null)
                 {
                     this.OpenForm(newForm, true, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The name 'OpenSearch' does not exist in the current context
-        /// <summary>
-        /// Handles the Click-event for the <c>_mnuFiDoctorCertificate</c> control.
-        /// </summary>
-        private void OpenFiDoctorCertificate()
-        {
-            try
-            {
-                // om ingen kund är vald så se till att en väljs
-                if (OpusGlobal.Instance().ActiveCustomer.ActorID == 0 || OpusGlobal.Instance().ActiveCustomer.ActorType != ActorType.Patient)
-                {
-                    CustomerSearchResult res = OpenSearch();
-                    if (res.DialogResult != DialogResult.OK || res.ActorType != ActorType.Patient)
-                    {
-                        UserMessage.ShowInformation(Resources.frmOpus_PatientMustBeSelectedToShowDoctorCertificate);
-                        return;
-                    }
-                }
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetFiDoctorCertificateForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
                 }
             }
             catch (Exception ex)
@@ -1220,26 +1062,9 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetReportTextsForm' and no accessible extension method 'GetReportTextsForm' accepting a first argument of type 'Service' could be found
-        private void OpenReportTexts()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetReportTextsForm(0);
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
 
-        // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase' and no accessible extension method 'DeleteDatabase' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase' and no accessible extension method 'DeleteDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         /// <summary>
         /// Handles the Click-event for the <c>mnuDeleteDatabase</c> control.
         /// </summary>
@@ -1248,7 +1073,7 @@ namespace OPUS.Main
             this.DeleteDatabase();
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'DetachAttachDatabase' and no accessible extension method 'DetachAttachDatabase' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'DetachAttachDatabase' and no accessible extension method 'DetachAttachDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         /// <summary>
         /// Handles the Click-event for the <c>mnuDetachAttachDatabase</c> control.
         /// </summary>

@@ -250,6 +250,174 @@ namespace OPUS.Main
         }
 
         // RALLAVIK/Main/frmRALLAVIK.cs, the only member that copy adds to frmOPUS (no designer piece creates mnuMunicipalityTypeSupport yet)
+
+        private void OpenReportTexts()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetReportTextsForm(0);
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>_mnuFiDoctorCertificate</c> control.
+        /// </summary>
+        private void OpenFiDoctorCertificate()
+        {
+            try
+            {
+                // om ingen kund är vald så se till att en väljs
+                if (OpusGlobal.Instance().ActiveCustomer.ActorID == 0 || OpusGlobal.Instance().ActiveCustomer.ActorType != ActorType.Patient)
+                {
+                    CustomerSearchResult res = OpenSearch();
+                    if (res.DialogResult != DialogResult.OK || res.ActorType != ActorType.Patient)
+                    {
+                        UserMessage.ShowInformation(Resources.frmOpus_PatientMustBeSelectedToShowDoctorCertificate);
+                        return;
+                    }
+                }
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetFiDoctorCertificateForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuPatientsTreatmentGroups</c>
+        /// control.
+        /// </summary>
+        private void OpenTreatmentGroups()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetTreatmentGroupsForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuPatientsImpressions</c>
+        /// control.
+        /// </summary>
+        private void OpenPatientImpressions()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetAvtrykkForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuReportsInvoicesReceiptsSurvey</c> control.
+        /// </summary>
+        private void OpenReportsInvoicesReceiptsSurvey()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetPatientSurveyForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, true, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuToolsDentool</c> control.
+        /// </summary>
+        private void OpenToolsDentool()
+        {
+            try
+            {
+                this.Refresh();
+
+                ClassicServiceObject.OpenDentool();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuSetupAllHourlyRates</c>
+        /// control.
+        /// </summary>
+        private void OpenSetupAllHourlyRates()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetCfgTimepriser();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuSetupAllSchools</c> control.
+        /// </summary>
+        private void OpenSetupAllSchools()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetCfgSkoleKretsForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
     #endregion frmOPUS
 }

@@ -189,15 +189,6 @@ namespace OPUS.Main
             JOURNAL1.CreditFeesForCredicare(e.JournalID);
         }
 
-        // waits for: 'ModelListType' does not contain a definition for 'PriceList'
-        private void OpenSortPricelists()
-        {
-            // The price list opens through the message broker on the Main queue, and then all
-            // forms are refreshed.
-            MessageBroker.Instance().PostMessage(this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PriceList), MessageQueues.Main);
-            RefreshAllForms();
-        }
-
         // waits for: The name 'ShowMenuPayzmart' does not exist in the current context
         private void menuAutomaticEntryOfPayments_DropDownOpening(object sender, EventArgs e)
         {
@@ -1065,11 +1056,6 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The name 'OpenSortPricelists' does not exist in the current context
-        private void MenuListOfPriceLists_Click(object sender, EventArgs e)
-        {
-            OpenSortPricelists();
-        }
 
         // waits for: The name 'V8RunCommand' does not exist in the current context
         /// <summary>

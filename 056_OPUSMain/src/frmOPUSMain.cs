@@ -264,5 +264,18 @@ namespace OPUS.Main
                 journal.Close();
             }
         }
+
+        private void MenuListOfPriceLists_Click(object sender, EventArgs e)
+        {
+            OpenSortPricelists();
+        }
+
+        private void OpenSortPricelists()
+        {
+            // The price list opens through the message broker on the Main queue, and then all
+            // forms are refreshed.
+            MessageBroker.Instance().PostMessage(this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PriceList), MessageQueues.Main);
+            RefreshAllForms();
+        }
     }
 }

@@ -605,6 +605,7 @@ namespace OPUS.Main
         }
 
 
+
         // waits for: The name 'OpenSMSMultipleAppointments' does not exist in the current context
         private void mnuSMSMultipleAppointments_Click(object sender, EventArgs e)
         {
@@ -663,12 +664,6 @@ namespace OPUS.Main
         private void mnuRestoreDatabase_Click(System.Object sender, System.EventArgs e)
         {
             RestoreDatabase();
-        }
-
-        // waits for: The name 'OpenSetupAllHourlyRates' does not exist in the current context
-        private void mnuHourlyRates_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSetupAllHourlyRates();
         }
 
         // waits for: The name 'OpenAppointmentBookTexts' does not exist in the current context

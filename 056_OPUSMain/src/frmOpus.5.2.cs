@@ -567,5 +567,11 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuHourlyRates_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupAllHourlyRates();
+        }
+
     }
 }
