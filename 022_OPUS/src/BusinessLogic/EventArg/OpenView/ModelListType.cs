@@ -16,5 +16,7 @@ namespace OPUS.BusinessLogic.EventArg.OpenView
         Preblockmodel = Preblock,
         Prescriptionlist = PrescriptionLists,
         PriceList = ListOfPriceLists,
+        // The name 056's OpenPredefinedPreblock posts for the preblock list.
+        PreblockModel = Preblock,
     }
 }
