@@ -1013,6 +1013,7 @@ namespace OPUS.Main
             this.mnuPreblockModelList.Name = "mnuPreblockModelList";
             this.mnuPreblockModelList.Size = new Size(251, 22);
             this.mnuPreblockModelList.Text = "PreblockList";
+            this.mnuPreblockModelList.Click += new System.EventHandler(mnuPreblockModelList_Click);
             //
             // mnuBookingCategory
             //

@@ -380,7 +380,7 @@ namespace OPUS.Main
             EprescriptionClose();
         }
 
-        // waits for: The type or namespace name 'Journal' does not exist in the namespace 'OPUS.Original'
+        // waits for: 'ElderixJournalFunction' does not contain a definition for 'View'
         /// <summary>
         /// Opens the dental record of the customer with the given customer number.
         /// </summary>

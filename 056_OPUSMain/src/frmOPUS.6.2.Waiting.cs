@@ -546,7 +546,7 @@ namespace OPUS.Main
 
         }
 
-        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning13'
+        // waits for: 'Norsk.OpusNInsuranceSystem' does not contain a definition for 'P2013'
         private void mnuSamleregningTrygdekontor13_Click(object sender, EventArgs e)
         {
             try
@@ -559,7 +559,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning14'
+        // waits for: 'Norsk.OpusNInsuranceSystem' does not contain a definition for 'P2014'
         private void mnuSamleregningTrygdekontor14_Click(object sender, EventArgs e)
         {
             try
@@ -598,7 +598,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning17'
+        // waits for: 'Norsk.OpusNInsuranceSystem' does not contain a definition for 'P2017'
         private void mnuSamleregningTrygdekontor17_Click(object sender, EventArgs e)
         {
             try
@@ -640,7 +640,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning20'
+        // waits for: 'Norsk.OpusNInsuranceSystem' does not contain a definition for 'P2020'
         /// <summary>
         /// Samleregninger gjeldende fra 01.01.20
         /// </summary>
@@ -656,7 +656,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' does not contain a definition for 'SkrivNoSamleregning21'
+        // waits for: 'Norsk.OpusNInsuranceSystem' does not contain a definition for 'P2021'
         /// <summary>
         /// Samleregninger gjeldende fra 01.01.21
         /// </summary>

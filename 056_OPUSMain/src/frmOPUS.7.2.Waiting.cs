@@ -82,15 +82,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'ModelListType' does not contain a definition for 'PreblockModel'
-        private void OpenPredefinedPreblock()
-        {
-            MessageBroker.Instance().PostMessage(
-                    this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PreblockModel), MessageQueues.Main);
-            RefreshAllForms();
-        }
-
-        // waits for: The name 'ObjUIScheduler' does not exist in the current context
+        // waits for: The type or namespace name 'BookingCategoryUI' could not be found
         private void mnuBookingCategory_Click(object sender, EventArgs e)
         {
             try
@@ -467,12 +459,6 @@ namespace OPUS.Main
         }
 
 
-
-        // waits for: The name 'OpenPredefinedPreblock' does not exist in the current context
-        private void mnuPreblockModelList_Click(object sender, EventArgs e)
-        {
-            OpenPredefinedPreblock();
-        }
 
         // waits for: The name 'CreatePatientSelectionInfo' does not exist in the current context
         /// <summary>

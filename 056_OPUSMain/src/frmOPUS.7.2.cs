@@ -355,5 +355,17 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuPreblockModelList_Click(object sender, EventArgs e)
+        {
+            OpenPredefinedPreblock();
+        }
+
+        private void OpenPredefinedPreblock()
+        {
+            MessageBroker.Instance().PostMessage(
+                    this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PreblockModel), MessageQueues.Main);
+            RefreshAllForms();
+        }
     }
 }

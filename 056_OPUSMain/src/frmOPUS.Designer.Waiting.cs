@@ -332,8 +332,6 @@ namespace OPUS.Main
             this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
             // line 1104
             this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
-            // line 1125
-            this.mnuPreblockModelList.Click += new System.EventHandler(mnuPreblockModelList_Click);
             // line 1132
             this.mnuBookingCategory.Click += new System.EventHandler(mnuBookingCategory_Click);
             // line 1147

@@ -330,7 +330,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch' and no accessible extension method 'OpenSearch' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: The type or namespace name 'RecallUI' could not be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuPatientsRecall</c> control.
         /// </summary>
@@ -387,7 +387,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch' and no accessible extension method 'OpenSearch' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: The type or namespace name 'RecallUI' could not be found
         /// <summary>
         /// Opens the recall dialog modally for patientID, with the flag set to true and bookingDate
         /// passed in. It returns the chosen recall GUID. Every other path returns an empty string:
@@ -482,7 +482,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: The type or namespace name 'frmWatchList' could not be found
         private void OpenWatchList(eWatchList listType)
         {
             try
@@ -498,7 +498,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'UIScheduler' does not contain a definition for 'GetAppointmentsForm' and no accessible extension method 'GetAppointmentsForm' accepting a first argument of type 'UIScheduler' could be found
         private void OpenAppointments()
         {
             try
@@ -516,7 +516,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'UIScheduler' does not contain a definition for 'GetPrintRecallCardsForm' and no accessible extension method 'GetPrintRecallCardsForm' accepting a first argument of type 'UIScheduler' could be found
         private void OpenPrintRecallCards()
         {
             try
@@ -535,7 +535,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'UIScheduler' does not contain a definition for 'GetBatchBookingsForm' and no accessible extension method 'GetBatchBookingsForm' accepting a first argument of type 'UIScheduler' could be found
         private void OpenGetBatchBookings()
         {
             try
@@ -551,7 +551,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: The type or namespace name 'frmWaitingListPatient' could not be found
         private void OpenWaitingList(bool showDialog)
         {
             try
@@ -595,7 +595,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ObjUIScheduler' does not exist in the current context
+        // waits for: 'UIScheduler' does not contain a definition for 'OpenBookRecall' and no accessible extension method 'OpenBookRecall' accepting a first argument of type 'UIScheduler' could be found
         private DataSet OpenBookRecall(Form parentForm, DateTime dtmBookFrom, DateTime dtmBookTo, DataSet dsSearchResult, bool recallOtherEmployee, DataRow overrideBookingModel, bool sendToUnverifiedGuardians)
         {
             try
@@ -711,7 +711,7 @@ namespace OPUS.Main
             }
         }//End Method
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenPreDefDentalContract' and no accessible extension method 'OpenPreDefDentalContract' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Pre-defined - Subscriptions.
         /// </summary>
@@ -727,7 +727,7 @@ namespace OPUS.Main
             }
         }//End Method
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenCertificate' and no accessible extension method 'OpenCertificate' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Cost Analysis/Certificate.
         /// </summary>
@@ -743,7 +743,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenCertificateList' and no accessible extension method 'OpenCertificateList' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Certificates.
         /// </summary>
@@ -759,7 +759,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenSeTVR2008Conditions' and no accessible extension method 'OpenSeTVR2008Conditions' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: TVR validation conditions.
         /// </summary>
@@ -794,7 +794,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'CheckNecessaryFKParameters' and no accessible extension method 'CheckNecessaryFKParameters' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI:Necessary Forskottssystemet-Parameters.
         /// </summary>
@@ -994,7 +994,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenFKPatientActor' and no accessible extension method 'OpenFKPatientActor' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Open Patient.
         /// </summary>

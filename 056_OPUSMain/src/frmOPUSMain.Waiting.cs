@@ -161,7 +161,7 @@ namespace OPUS.Main
             return ((int)opusSetting.GetSetting((int)Categories.ReaderOpusMail, (byte)ReaderOpusMail.AutoReadTimerIntervalIn10H)) * 60 * 60 * 1000;
         }
 
-        // waits for: The type or namespace name 'CredicareController' could not be found
+        // waits for: 'CredicareController' does not contain a definition for 'CredicareAutoExport' and no accessible extension method 'CredicareAutoExport' accepting a first argument of type 'CredicareController' could be found
         private void CredicareTimerEventProcessor()
         {
             // Every exception from the export is swallowed here, and the caller gets no sign that

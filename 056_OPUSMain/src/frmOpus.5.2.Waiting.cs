@@ -329,7 +329,7 @@ namespace OPUS.Main
             }            
         }
 
-        // waits for: The name 'ObjUIScheduler' does not exist in the current context
+        // waits for: 'UIScheduler' does not contain a definition for 'OpenBookingModel' and no accessible extension method 'OpenBookingModel' accepting a first argument of type 'UIScheduler' could be found
         private void OpenPredefinedBookings()
         {
             try
@@ -466,7 +466,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'SMS' could not be found
+        // waits for: 'SMS_Type' does not contain a definition for '_NONE'
         /// <summary>
         /// A single SMS is built for the active patient and edited in frmSMS. The list is saved
         /// only on OK, and each entry in smsList is written, since the dialog works on that list.
@@ -502,7 +502,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'SMS' could not be found
+        // waits for: 'SMS_Type' does not contain a definition for '_NONE'
         /// <summary>
         /// Same flow as SendPatientSMS, but with no patient (actor 0), blank text and receivers,
         /// and only the originally created object saved on OK.
@@ -546,7 +546,7 @@ namespace OPUS.Main
             OpenPrintInvoicesList();
         }
 
-        // waits for: The type or namespace name 'UISeTVR2008' could not be found
+        // waits for: 'UISeTVR2008' does not contain a definition for 'TandenCheckPatient' and no accessible extension method 'TandenCheckPatient' accepting a first argument of type 'UISeTVR2008' could be found
         private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)
         {
             try
