@@ -554,12 +554,14 @@ namespace OPUS.Main
             mnuPatientStatistics.Name = "mnuPatientStatistics";
             mnuPatientStatistics.Size = new System.Drawing.Size(238, 22);
             mnuPatientStatistics.Text = "Patient Statistics";
+            mnuPatientStatistics.Click += new System.EventHandler(this.mnuPatientStatistics_Click);
             // 
             // mnuPatientLoyalty
             // 
             mnuPatientLoyalty.Name = "mnuPatientLoyalty";
             mnuPatientLoyalty.Size = new System.Drawing.Size(238, 22);
             mnuPatientLoyalty.Text = "Patient Loyalty";
+            mnuPatientLoyalty.Click += new System.EventHandler(this.mnuPatientLoyalty_Click);
             // 
             // mnuOralHealth
             // 

@@ -39,38 +39,12 @@ namespace OPUS.Main
             OpenPaymentSurvey(false);
         }
 
-        // waits for: The name 'OpenPatientStatistics' does not exist in the current context
-        private void mnuPatientStatistics_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenPatientStatistics(false);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: The name 'OpenAppointmentStatistics' does not exist in the current context
         private void mnuAppointmentStatistics_Click(object sender, EventArgs e)
         {
             try
             {
                 OpenAppointmentStatistics(false);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
-        // waits for: The name 'OpenPatientLoyalty' does not exist in the current context
-        private void mnuPatientLoyalty_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenPatientLoyalty(false);
             }
             catch (Exception exc)
             {

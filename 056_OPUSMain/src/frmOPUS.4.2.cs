@@ -714,6 +714,30 @@ namespace OPUS.Main
             OpenFiDoctorCertificate();
         }
 
+
+        private void mnuPatientLoyalty_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenPatientLoyalty(false);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuPatientStatistics_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenPatientStatistics(false);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 
 }

@@ -3,7 +3,9 @@
 // OpenInvoicePayment, which the Accounting menu's mnuInvoicePayment handlers (frmOPUS.4.2.cs) and the Elderix
 // functions of the other versions' timers (frmOPUS.9.cs, frmOPUSMain.Waiting.cs) call with the Elderix function,
 // the V8 ids and the Elderix parameter: it opens the payment window through 007's Service.GetPaymentForm, handing
-// it the pay terminal of the active business (none when no terminal is set up for it).
+// it the pay terminal of the active business (none when no terminal is set up for it). OpenPatientStatistics and
+// OpenPatientLoyalty, which the Reports menu's handlers (frmOPUS.4.2.cs) call with false and the Elderix functions
+// with true, open 007's patient statistics form through Service.GetPatientStatisticsForm/GetPatientLoyaltyForm.
 using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
@@ -25,6 +27,39 @@ namespace OPUS.Main
                 this.Refresh();
                 PayTerminal payTerminal = _payTerminalController != null ? _payTerminalController.CurrentPayTerminal : null;
                 Form newForm = ClassicServiceObject.GetPaymentForm(ref payTerminal, elderixFunction, v8Ids, elderixParameter);
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+        private void OpenPatientStatistics(bool isStartedFromElderix)
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetPatientStatisticsForm(isStartedFromElderix);
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenPatientLoyalty(bool isStartedFromElderix)
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetPatientLoyaltyForm(isStartedFromElderix);
                 if (newForm != null)
                 {
                     this.OpenForm(newForm, false, false, true);

@@ -248,10 +248,6 @@ namespace OPUS.Main
             mnuWaitingListStatistics.Click += new System.EventHandler(this.mnuAbsenteeCanceled_Click);
             // line 617
             mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
-            // line 624
-            mnuPatientStatistics.Click += new System.EventHandler(this.mnuPatientStatistics_Click);
-            // line 631
-            mnuPatientLoyalty.Click += new System.EventHandler(this.mnuPatientLoyalty_Click);
             // line 639
             mnuOralHealth.Click += new System.EventHandler(this.mnuOralHealth_Click);
             // line 647
