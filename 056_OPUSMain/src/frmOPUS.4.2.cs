@@ -688,6 +688,56 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
+
+        private void mnuRecieptsInvoices_Click(object sender, EventArgs e)
+        {
+            OpenReportsInvoicesReceiptsSurvey();
+        }
+
+        private void mnuSchools_Click(object sender, EventArgs e)
+        {
+            OpenSetupAllSchools();
+        }
+
+        private void mnuImpressionTrays_Click(object sender, EventArgs e)
+        {
+            OpenPatientImpressions();
+        }
+
+        private void mnuDenTool_Click(object sender, EventArgs e)
+        {
+            OpenToolsDentool();
+        }
+
+        private void mnuLakarIntASV6_Click(object sender, EventArgs e)
+        {
+            OpenFiDoctorCertificate();
+        }
+
+
+        private void mnuPatientLoyalty_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenPatientLoyalty(false);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuPatientStatistics_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenPatientStatistics(false);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 
 }

@@ -82,33 +82,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetReportTextsForm' and no accessible extension method 'GetReportTextsForm' accepting a first argument of type 'Service' could be found
-        private void mnuPrintoutTextsPerBusiness_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                                var form = ClassicServiceObject.GetReportTextsForm(OpusGlobal.Instance().ActiveBusinessHandler.Data.BLID);
-                // A null form means there is nothing to open.
-                if (form != null)
-                {
-                    OpenForm(form, false, false, true, false);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'ModelListType' does not contain a definition for 'PreblockModel'
-        private void OpenPredefinedPreblock()
-        {
-            MessageBroker.Instance().PostMessage(
-                    this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PreblockModel), MessageQueues.Main);
-            RefreshAllForms();
-        }
-
-        // waits for: The name 'ObjUIScheduler' does not exist in the current context
+        // waits for: The type or namespace name 'BookingCategoryUI' could not be found
         private void mnuBookingCategory_Click(object sender, EventArgs e)
         {
             try
@@ -485,11 +459,6 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The name 'OpenPredefinedPreblock' does not exist in the current context
-        private void mnuPreblockModelList_Click(object sender, EventArgs e)
-        {
-            OpenPredefinedPreblock();
-        }
 
         // waits for: The name 'CreatePatientSelectionInfo' does not exist in the current context
         /// <summary>

@@ -338,5 +338,34 @@ namespace OPUS.Main
         }
         #endregion
 
+
+        private void mnuPrintoutTextsPerBusiness_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                                var form = ClassicServiceObject.GetReportTextsForm(OpusGlobal.Instance().ActiveBusinessHandler.Data.BLID);
+                // A null form means there is nothing to open.
+                if (form != null)
+                {
+                    OpenForm(form, false, false, true, false);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuPreblockModelList_Click(object sender, EventArgs e)
+        {
+            OpenPredefinedPreblock();
+        }
+
+        private void OpenPredefinedPreblock()
+        {
+            MessageBroker.Instance().PostMessage(
+                    this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PreblockModel), MessageQueues.Main);
+            RefreshAllForms();
+        }
     }
 }

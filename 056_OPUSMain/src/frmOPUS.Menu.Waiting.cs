@@ -68,27 +68,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetCfgSkoleKretsForm' and no accessible extension method 'GetCfgSkoleKretsForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuSetupAllSchools</c> control.
-        /// </summary>
-        private void OpenSetupAllSchools()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetCfgSkoleKretsForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'Service' does not contain a definition for 'OpenAuditAdminDB' and no accessible extension method 'OpenAuditAdminDB' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuSetupAllAuditing</c>
@@ -248,46 +227,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetCfgTimepriser' and no accessible extension method 'GetCfgTimepriser' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuSetupAllHourlyRates</c>
-        /// control.
-        /// </summary>
-        private void OpenSetupAllHourlyRates()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetCfgTimepriser();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'Service' does not contain a definition for 'OpenDentool' and no accessible extension method 'OpenDentool' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuToolsDentool</c> control.
-        /// </summary>
-        private void OpenToolsDentool()
-        {
-            try
-            {
-                this.Refresh();
-
-                ClassicServiceObject.OpenDentool();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmImport' could not be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuToolsImportPatPopulationRegister</c> control.
@@ -364,27 +303,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetPatientSurveyForm' and no accessible extension method 'GetPatientSurveyForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuReportsInvoicesReceiptsSurvey</c> control.
-        /// </summary>
-        private void OpenReportsInvoicesReceiptsSurvey()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetPatientSurveyForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, true, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'Service' does not contain a definition for 'OpenQueryAdminDB' and no accessible extension method 'OpenQueryAdminDB' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuReportsAuditing</c> control.
@@ -412,29 +330,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetAvtrykkForm' and no accessible extension method 'GetAvtrykkForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuPatientsImpressions</c>
-        /// control.
-        /// </summary>
-        private void OpenPatientImpressions()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetAvtrykkForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch' and no accessible extension method 'OpenSearch' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: The type or namespace name 'RecallUI' could not be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuPatientsRecall</c> control.
         /// </summary>
@@ -491,7 +387,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSearch' and no accessible extension method 'OpenSearch' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: The type or namespace name 'RecallUI' could not be found
         /// <summary>
         /// Opens the recall dialog modally for patientID, with the flag set to true and bookingDate
         /// passed in. It returns the chosen recall GUID. Every other path returns an empty string:
@@ -544,29 +440,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetTreatmentGroupsForm' and no accessible extension method 'GetTreatmentGroupsForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuPatientsTreatmentGroups</c>
-        /// control.
-        /// </summary>
-        private void OpenTreatmentGroups()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetTreatmentGroupsForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-
-        }
-
         // waits for: 'Service' does not contain a definition for 'GetSESubscriptionForm' and no accessible extension method 'GetSESubscriptionForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuDentalCareSubs</c> control.
@@ -609,38 +482,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenSearch' does not exist in the current context
-        /// <summary>
-        /// Handles the Click-event for the <c>_mnuFiDoctorCertificate</c> control.
-        /// </summary>
-        private void OpenFiDoctorCertificate()
-        {
-            try
-            {
-                // om ingen kund är vald så se till att en väljs
-                if (OpusGlobal.Instance().ActiveCustomer.ActorID == 0 || OpusGlobal.Instance().ActiveCustomer.ActorType != ActorType.Patient)
-                {
-                    CustomerSearchResult res = OpenSearch();
-                    if (res.DialogResult != DialogResult.OK || res.ActorType != ActorType.Patient)
-                    {
-                        UserMessage.ShowInformation(Resources.frmOpus_PatientMustBeSelectedToShowDoctorCertificate);
-                        return;
-                    }
-                }
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetFiDoctorCertificateForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: The type or namespace name 'frmWatchList' could not be found
         private void OpenWatchList(eWatchList listType)
         {
             try
@@ -656,7 +498,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'UIScheduler' does not contain a definition for 'GetAppointmentsForm' and no accessible extension method 'GetAppointmentsForm' accepting a first argument of type 'UIScheduler' could be found
         private void OpenAppointments()
         {
             try
@@ -674,7 +516,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'UIScheduler' does not contain a definition for 'GetPrintRecallCardsForm' and no accessible extension method 'GetPrintRecallCardsForm' accepting a first argument of type 'UIScheduler' could be found
         private void OpenPrintRecallCards()
         {
             try
@@ -693,7 +535,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'UIScheduler' does not contain a definition for 'GetBatchBookingsForm' and no accessible extension method 'GetBatchBookingsForm' accepting a first argument of type 'UIScheduler' could be found
         private void OpenGetBatchBookings()
         {
             try
@@ -709,7 +551,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ObjUIScheduler' and no accessible extension method 'ObjUIScheduler' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: The type or namespace name 'frmWaitingListPatient' could not be found
         private void OpenWaitingList(bool showDialog)
         {
             try
@@ -753,7 +595,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ObjUIScheduler' does not exist in the current context
+        // waits for: 'UIScheduler' does not contain a definition for 'OpenBookRecall' and no accessible extension method 'OpenBookRecall' accepting a first argument of type 'UIScheduler' could be found
         private DataSet OpenBookRecall(Form parentForm, DateTime dtmBookFrom, DateTime dtmBookTo, DataSet dsSearchResult, bool recallOtherEmployee, DataRow overrideBookingModel, bool sendToUnverifiedGuardians)
         {
             try
@@ -869,7 +711,7 @@ namespace OPUS.Main
             }
         }//End Method
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenPreDefDentalContract' and no accessible extension method 'OpenPreDefDentalContract' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Pre-defined - Subscriptions.
         /// </summary>
@@ -885,7 +727,7 @@ namespace OPUS.Main
             }
         }//End Method
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenCertificate' and no accessible extension method 'OpenCertificate' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Cost Analysis/Certificate.
         /// </summary>
@@ -901,7 +743,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenCertificateList' and no accessible extension method 'OpenCertificateList' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Certificates.
         /// </summary>
@@ -917,7 +759,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenSeTVR2008Conditions' and no accessible extension method 'OpenSeTVR2008Conditions' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: TVR validation conditions.
         /// </summary>
@@ -952,7 +794,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'CheckNecessaryFKParameters' and no accessible extension method 'CheckNecessaryFKParameters' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI:Necessary Forskottssystemet-Parameters.
         /// </summary>
@@ -1152,7 +994,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 018's UISeTVR2008 lacks the member this calls (left out of 018 with its FK screens)
+        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenFKPatientActor' and no accessible extension method 'OpenFKPatientActor' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Open Patient.
         /// </summary>
@@ -1220,26 +1062,9 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetReportTextsForm' and no accessible extension method 'GetReportTextsForm' accepting a first argument of type 'Service' could be found
-        private void OpenReportTexts()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetReportTextsForm(0);
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
 
-        // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase' and no accessible extension method 'DeleteDatabase' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase' and no accessible extension method 'DeleteDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         /// <summary>
         /// Handles the Click-event for the <c>mnuDeleteDatabase</c> control.
         /// </summary>
@@ -1248,7 +1073,7 @@ namespace OPUS.Main
             this.DeleteDatabase();
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'DetachAttachDatabase' and no accessible extension method 'DetachAttachDatabase' accepting a first argument of type 'frmOPUS' could be found
+        // waits for: 'frmOPUS' does not contain a definition for 'DetachAttachDatabase' and no accessible extension method 'DetachAttachDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         /// <summary>
         /// Handles the Click-event for the <c>mnuDetachAttachDatabase</c> control.
         /// </summary>

@@ -161,7 +161,7 @@ namespace OPUS.Main
             return ((int)opusSetting.GetSetting((int)Categories.ReaderOpusMail, (byte)ReaderOpusMail.AutoReadTimerIntervalIn10H)) * 60 * 60 * 1000;
         }
 
-        // waits for: The type or namespace name 'CredicareController' could not be found
+        // waits for: 'CredicareController' does not contain a definition for 'CredicareAutoExport' and no accessible extension method 'CredicareAutoExport' accepting a first argument of type 'CredicareController' could be found
         private void CredicareTimerEventProcessor()
         {
             // Every exception from the export is swallowed here, and the caller gets no sign that
@@ -187,15 +187,6 @@ namespace OPUS.Main
         private void CredicareController_CreditFeesForCredicare(object sender, OPUS.BusinessLogic.EventArg.CreditFeesForCredicareEventArgs e)
         {
             JOURNAL1.CreditFeesForCredicare(e.JournalID);
-        }
-
-        // waits for: 'ModelListType' does not contain a definition for 'PriceList'
-        private void OpenSortPricelists()
-        {
-            // The price list opens through the message broker on the Main queue, and then all
-            // forms are refreshed.
-            MessageBroker.Instance().PostMessage(this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PriceList), MessageQueues.Main);
-            RefreshAllForms();
         }
 
         // waits for: The name 'ShowMenuPayzmart' does not exist in the current context
@@ -1065,11 +1056,6 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The name 'OpenSortPricelists' does not exist in the current context
-        private void MenuListOfPriceLists_Click(object sender, EventArgs e)
-        {
-            OpenSortPricelists();
-        }
 
         // waits for: The name 'V8RunCommand' does not exist in the current context
         /// <summary>
