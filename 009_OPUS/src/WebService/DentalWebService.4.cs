@@ -15,7 +15,6 @@ using OPUS.Main;
 using OPUS.Data.Main;
 using System.Transactions;
 
-
 namespace OPUS.WebService
 {
     public partial class DentalWebService : BaseServer
@@ -85,7 +84,6 @@ namespace OPUS.WebService
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
             dental.UpdateSeFkPatientActorRecordMessage_V3(patientID, recordMessageStartTreatment, recordMessageHighCost);
         }
-
 
         /// <summary>
         /// The caller owns the connection and transaction. Both are passed by ref, so the facade
@@ -362,47 +360,6 @@ namespace OPUS.WebService
         }
 
         /// <summary>
-        /// A test call only. The returned Guid can be used to fetch the test round-trip response.
-        /// </summary>
-        public System.Guid TandenTestRoundTrip_V3(int businessID, string organizationNo, string clinicID, string dentistID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-
-            return dental.TandenTestRoundTrip_V3(personalIdentityNumber, businessID, organizationNo, clinicID, dentistID);
-        }
-
-        public System.Guid TandenTestConnectivity_V3(int businessID, string organizationNo)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-
-            return dental.TandenTestConnectivity_V3(personalIdentityNumber, businessID, organizationNo);
-        }
-
-        /// <summary>
-        /// Overloads of TandenGetMessage_V3: without a requestID, with one, and with saveToDB. The
-        /// last one returns a result type instead of an int.
-        /// </summary>
-        public int TandenGetMessage_V3(int businessID, string organizationNo, string clinicID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return dental.TandenGetMessage_V3(personalIdentityNumber, businessID, organizationNo, clinicID);
-        }
-
-        public int TandenGetMessage_V3(int businessID, string organizationNo, string clinicID, System.Guid requestID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return dental.TandenGetMessage_V3(personalIdentityNumber, businessID, organizationNo, clinicID, requestID);
-        }
-
-        /// <summary>
         /// An overload that takes only actor IDs. Org number and business ID are read from the
         /// active session, so it checks patients against the business currently active.
         /// </summary>
@@ -454,13 +411,6 @@ namespace OPUS.WebService
             OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
             dental.LoginInfo = LoginInfo;
             return dental.TandenGetPreAssessmentSTBResponse_V3(businessID);
-        }
-
-        public System.Data.DataSet TandenGetTestRoundTripResponse_V3(int businessID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.TandenGetTestRoundTripResponse_V3(businessID);
         }
 
         public System.Data.DataSet TandenGetErrorResponse_V3(int businessID)
@@ -630,24 +580,6 @@ namespace OPUS.WebService
             OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
             dental.LoginInfo = LoginInfo;
             return dental.CountPreviousClaims_V3(ClinicID, PatientID, date, onlyNonSubmitted);
-        }
-
-        /// <summary>
-        /// Without a requestID, all pending claim responses for the clinic are processed. The
-        /// overload below limits processing to one request.
-        /// </summary>
-        public System.Data.DataSet ProcessClaimResponses_V3(int businessID, string clinicID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.ProcessClaimResponses_V3(businessID, clinicID);
-        }
-
-        public System.Data.DataSet ProcessClaimResponses_V3(int businessID, string clinicID, System.Guid requestID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
         }
 
         public System.Data.DataSet ProcessDentalCareContractResponses_V3(int businessID, string clinicID)

@@ -38,15 +38,6 @@ namespace OPUS.WebService
             return dental.FileSendAttachment(businessID, clinicId, orgNumber, userId, filename, contentType, base64Content, externalId, transactionid, endflag, requestId);
         }
 
-        public System.Data.DataSet GetPaymentSpecificationByRequestID(System.Guid requestID)
-        {
-            Dental dental = new Dental();
-            // LoginInfo is read from the global session at this moment; the facade carries it, not
-            // this object.
-            dental.LoginInfo = LoginInfo;
-            return dental.GetPaymentSpecificationByRequestID(requestID);
-        }
-
         public int GetFaktIDByFKResponseMessageID(int SeFKResponseMessageID)
         {
             Dental dental = new Dental();
@@ -95,93 +86,6 @@ namespace OPUS.WebService
             return dental.GetSeClaimMessageOwnerInfo(claimID);
         }
 
-        public System.Data.DataSet GetPaymentSpecificationByMessageID(int messageID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.GetPaymentSpecificationByMessageID(messageID);
-        }
-
-        public System.Data.DataSet GetClaimMessageByID(int id)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.GetClaimMessageByID(id);
-        }
-
-        public System.Data.DataSet GetClaimMessageByRecordID(List<int> recordID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.GetClaimMessageByRecordID(recordID);
-        }
-
-        public System.Data.DataSet GetNewClaimMessageByRecordID(List<int> recordID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.GetNewClaimMessageByRecordID(recordID);
-        }
-
-        /// <summary>
-        /// onlyNonSubmitted limits the count to claims that have not been sent yet.
-        /// </summary>
-        public int CountPreviousClaims(int ClinicID, string PatientID, DateTime date, bool onlyNonSubmitted)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.CountPreviousClaims(ClinicID, PatientID, date, onlyNonSubmitted);
-        }
-
-        public System.Data.DataSet GetTreatmentPeriodStart(Int32 actorID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.GetTreatmentPeriodStart(actorID);
-        }
-
-        /// <summary>
-        /// Response processing is scoped to one business and one clinic per call.
-        /// </summary>
-        public System.Data.DataSet ProcessClaimResponses(Int32 businessID, string clinicID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.ProcessClaimResponses(businessID, clinicID);
-        }
-
-        public System.Data.DataSet ProcessDentalCareContractResponses(Int32 businessID, string clinicID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.ProcessDentalCareContractResponses(businessID, clinicID);
-        }
-
-        public System.Data.DataSet GetDentalExaminationById(Int32 ExaminationID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.GetDentalExaminationById(ExaminationID);
-        }
-
-        public System.Data.DataSet GetDentalExaminationFIById(int ExaminationID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.GetDentalExaminationFIById(ExaminationID);
-        }
-
-        /// <summary>
-        /// The returned DataSet comes from the facade, so callers should use it instead of the one
-        /// they passed in.
-        /// </summary>
-        public System.Data.DataSet InsertDentalExaminationFI(System.Data.DataSet dataSetToUse)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.InsertDentalExaminationFI(dataSetToUse);
-        }
-
         public System.Data.DataSet GetSeDentalCareContractByID(Int32 ID)
         {
             Dental dental = new Dental();
@@ -189,29 +93,11 @@ namespace OPUS.WebService
             return dental.GetSeDentalCareContractByID(ID);
         }
 
-        public System.Data.DataSet GetSePreDefDentalContractByBusinessID(Int32 businessID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.GetSePreDefDentalContractByBusinessID(businessID);
-        }
-
         public System.Data.DataSet GetCorrectionRowForStatusL(Int32 seClaimMessageID, Int32 fkActorID)
         {
             Dental dental = new Dental();
             dental.LoginInfo = LoginInfo;
             return dental.GetCorrectionRowForStatusL(seClaimMessageID, fkActorID);
-        }
-
-        /// <summary>
-        /// Meant to be called after a care contract's end date has changed, so dependent data
-        /// follows the new date.
-        /// </summary>
-        public void UpdateAfterChangedEndDateOfDentalCareContract_V4(int actorID, int seDentalCareContractId, DateTime endDate)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            dental.UpdateAfterChangedEndDateOfDentalCareContract_V4(actorID, seDentalCareContractId, endDate);
         }
 
         /// <summary>
