@@ -1,5 +1,4 @@
-// Moved unchanged out of Dental.12.Tanden.cs: members that wait for the FK Tanden V5-V8 schema types
-// (OPUS.DataAccess.Dental.TandenV5..V8, not yet in 022) or for 022 TandenFacade/TandenFetcher members still left out.
+// Members of Dental moved unchanged out of Dental.12.Tanden.cs: they wait for 022 Tanden facade members still left out or FK schema types written nowhere (see the project file).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -13,43 +12,16 @@ namespace OPUS.Server.Facade
 {
     public partial class Dental : Base
     {
-        public DataSet GetSePreDefDentalContractByBusinessID(int businessID)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.GetSePreDefDentalContractByBusinessID(businessID);
-        }
-
         /// <summary>
-        /// The caller's DataSet is passed straight through, and the DataSet the facade returns is
-        /// handed back unchanged.
+        /// Each call builds a fresh TandenFacade and copies this session's LoginInfo onto it before
+        /// use, so the data layer runs under the caller's session. Dropping the assignment would
+        /// run the call with no session.
         /// </summary>
-        public DataSet InsertDentalExaminationFI(global::System.Data.DataSet dataSetToUse)
+        public DataSet GetTreatmentPeriodStart(int actorID)
         {
             TandenFacade tanFacade = new TandenFacade();
             tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.InsertDentalExaminationFI(dataSetToUse);
-        }
-
-        public DataSet GetDentalExaminationFIById(int ExaminationID)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.GetDentalExaminationFIById(ExaminationID);
-        }
-
-        public DataSet GetDentalExaminationById(int ExaminationID)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.GetDentalExaminationById(ExaminationID);
-        }
-
-        public DataSet ProcessDentalCareContractResponses(int businessID, string clinicID)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.ProcessDentalCareContractResponses(businessID, clinicID);
+            return tanFacade.GetTreatmentPeriodStart(actorID);
         }
 
         /// <summary>
@@ -63,16 +35,43 @@ namespace OPUS.Server.Facade
             return tanFacade.ProcessClaimResponses(businessID, clinicID);
         }
 
-        /// <summary>
-        /// Each call builds a fresh TandenFacade and copies this session's LoginInfo onto it before
-        /// use, so the data layer runs under the caller's session. Dropping the assignment would
-        /// run the call with no session.
-        /// </summary>
-        public DataSet GetTreatmentPeriodStart(int actorID)
+        public DataSet ProcessDentalCareContractResponses(int businessID, string clinicID)
         {
             TandenFacade tanFacade = new TandenFacade();
             tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.GetTreatmentPeriodStart(actorID);
+            return tanFacade.ProcessDentalCareContractResponses(businessID, clinicID);
+        }
+
+        public DataSet GetDentalExaminationById(int ExaminationID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.GetDentalExaminationById(ExaminationID);
+        }
+
+        public DataSet GetDentalExaminationFIById(int ExaminationID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.GetDentalExaminationFIById(ExaminationID);
+        }
+
+        /// <summary>
+        /// The caller's DataSet is passed straight through, and the DataSet the facade returns is
+        /// handed back unchanged.
+        /// </summary>
+        public DataSet InsertDentalExaminationFI(global::System.Data.DataSet dataSetToUse)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.InsertDentalExaminationFI(dataSetToUse);
+        }
+
+        public DataSet GetSePreDefDentalContractByBusinessID(int businessID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.GetSePreDefDentalContractByBusinessID(businessID);
         }
     }
 }

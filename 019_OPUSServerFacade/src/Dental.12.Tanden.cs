@@ -64,5 +64,11 @@ namespace OPUS.Server.Facade
             sjukraFacade.LoginInfo = LoginInfo;
             return sjukraFacade.SaveClaimRequest(dsToUpdate);
         }
+
+
+
+
+
+
     }
 }

@@ -1,6 +1,4 @@
-// Moved unchanged out of Dental.2.Tanden.cs: they call 022 TandenFacade members that stand only in pieces still left out
-// (TandenTestRoundTrip_V3, TandenTestConnectivity_V3, GetTestRoundTripResponse_V3, ProcessClaimResponses_V3) or in another form
-// (TandenGetMessage_V3 without requestID/saveToDB).
+// Members of Dental moved unchanged out of Dental.2.Tanden.cs: they wait for 022 Tanden facade members still left out or FK schema types written nowhere (see the project file).
 using System;
 using System.Data;
 using System.Data.SqlClient;
@@ -12,39 +10,21 @@ namespace OPUS.Server.Facade
 {
 	public partial class Dental : OPUS.Server.Facade.Base
     {
-		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID, Guid requestID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID, requestID);
-		}		
-
 		/// <summary>
-		/// Overload without requestID; the overload below also forwards one request id.
+		/// Round-trip testing method TandenRTRequest
 		/// </summary>
-		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID)
+		public Guid TandenTestRoundTrip_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID)
 		{
 			TandenFacade tandenFacade = new TandenFacade();
 			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID);
+			return tandenFacade.TandenTestRoundTrip_V3(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
 		}
 
-		/// <summary>
-		/// Gets all messages with type TestRoundTripResponse
-		/// </summary>
-		/// <returns>A dataset that needs to be saved to DB</returns>
-		public DataSet TandenGetTestRoundTripResponse_V3(int businessID)
+		public Guid TandenTestConnectivity_V3(string strUserSSN, int businessID, string organizationNo)
 		{
 			TandenFacade tandenFacade = new TandenFacade();
 			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.GetTestRoundTripResponse_V3(businessID);
-		}
-
-		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, Guid requestID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID, requestID);
+			return tandenFacade.TandenTestConnectivity_V3(strUserSSN, businessID, organizationNo);
 		}
 
 		/// <summary>
@@ -59,21 +39,39 @@ namespace OPUS.Server.Facade
 			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID);
 		}
 
-		public Guid TandenTestConnectivity_V3(string strUserSSN, int businessID, string organizationNo)
+		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, Guid requestID)
 		{
 			TandenFacade tandenFacade = new TandenFacade();
 			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenTestConnectivity_V3(strUserSSN, businessID, organizationNo);
+			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID, requestID);
 		}
 
 		/// <summary>
-		/// Round-trip testing method TandenRTRequest
+		/// Gets all messages with type TestRoundTripResponse
 		/// </summary>
-		public Guid TandenTestRoundTrip_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID)
+		/// <returns>A dataset that needs to be saved to DB</returns>
+		public DataSet TandenGetTestRoundTripResponse_V3(int businessID)
 		{
 			TandenFacade tandenFacade = new TandenFacade();
 			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenTestRoundTrip_V3(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
+			return tandenFacade.GetTestRoundTripResponse_V3(businessID);
 		}
+
+		/// <summary>
+		/// Overload without requestID; the overload below also forwards one request id.
+		/// </summary>
+		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = this.LoginInfo;
+			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID);
+		}
+
+		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID, Guid requestID)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = this.LoginInfo;
+			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID, requestID);
+		}		
     }
 }

@@ -346,5 +346,11 @@ namespace OPUS.Server.Facade
 		}
 
 
+
+
+
+
+
+
     }
 }

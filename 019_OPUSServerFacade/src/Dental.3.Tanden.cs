@@ -192,5 +192,30 @@ namespace OPUS.Server.Facade
 
             return tandenFacade.GetPaymentSpecificationResponse_V4(businessID);
         }
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
     }
 }

@@ -1,5 +1,4 @@
-// Moved unchanged out of Dental.Tanden.cs: they call 022 TandenFacade members that wait in TandenFacade.34/.35.TandenV1.cs
-// (they read stored messages of the first Tanden schema).
+// Members of Dental moved unchanged out of Dental.Tanden.cs: they wait for 022 Tanden facade members still left out or FK schema types written nowhere (see the project file).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -14,18 +13,11 @@ namespace OPUS.Server.Facade
 {
   public partial class Dental : Base, IDisposable
     {
-    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
+    public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
     {
       TandenFacade tf = new TandenFacade();
       tf.LoginInfo = this.LoginInfo;
-      return tf.ProcessDentalCareContractResponses_V2(businessID, clinicID);
-    }
-
-    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, Guid requestID)
-    {
-      TandenFacade tf = new TandenFacade();
-      tf.LoginInfo = this.LoginInfo;
-      return tf.ProcessClaimResponses_V2(businessID, clinicID, requestID);
+      return tf.GetSubmitClaimResponse_V2(businessID);
     }
 
     /// <summary>
@@ -39,11 +31,18 @@ namespace OPUS.Server.Facade
       return tf.ProcessClaimResponses_V2(businessID, clinicID);
     }
 
-    public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
+    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, Guid requestID)
     {
       TandenFacade tf = new TandenFacade();
       tf.LoginInfo = this.LoginInfo;
-      return tf.GetSubmitClaimResponse_V2(businessID);
+      return tf.ProcessClaimResponses_V2(businessID, clinicID, requestID);
+    }
+
+    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
+    {
+      TandenFacade tf = new TandenFacade();
+      tf.LoginInfo = this.LoginInfo;
+      return tf.ProcessDentalCareContractResponses_V2(businessID, clinicID);
     }
     }
 }

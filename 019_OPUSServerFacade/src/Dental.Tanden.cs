@@ -466,5 +466,8 @@ namespace OPUS.Server.Facade
       tf.LoginInfo = this.LoginInfo;
       return tf.GetSePreDefDentalContractByBusinessID_V2(businessID);
     }
+
+
+
     }
 }
