@@ -1,4 +1,4 @@
-// Members of DeviationStatisticsViewModel moved unchanged: the printout builds rptDynamicDataset and the Excel save calls OPUS.BusinessLogic.Helpers.ExcelHelper, both standing nowhere.
+// Members of DeviationStatisticsViewModel moved unchanged: the Excel save calls OPUS.BusinessLogic.Helpers.ExcelHelper, standing nowhere.
     using System;
     using System.Collections.Generic;
     using System.Data;
@@ -52,37 +52,6 @@ namespace Rallavik.UI.Wpf.ViewModel
                     ExcelHelper.ToExcel(GetPatientDataTable(), saveDialog.FileName, new StreamWriter(saveDialog.FileName));
                 }
             }
-        }
-
-        private void ExecutePrintTask()
-        {
-            // Data has to be filled by a fetch or an export before printing, because its
-            // properties are set here without a null check.
-            Data.FromDate = DateFromToYear.From;
-            Data.ToDate = DateFromToYear.To;
-            Data.SelectedFilter = GetSelectedFilterString();
-
-            ActiveReport rpt;
-            // Tab 0 prints the summed totals, and any other tab prints the per-patient table.
-            if (_selectedTab == 0)
-            {
-                rpt = new rptDeviationStatisticsSums(Data);
-                rpt.PageSettings.Orientation = PageOrientation.Portrait;
-            }
-            else
-            {
-                DataSet individualData = new DataSet();
-                individualData.Tables.Add(GetPatientDataTable());
-                // The end date is shown one day earlier than Data.ToDate, which suggests the
-                // stored end is exclusive. For example, a stored end of 2 March prints as 1 March.
-                rpt = new rptDynamicDataset(individualData, "IndividualData", GetRowStyles(individualData), false, Resources.Deviation_HeaderIndividualData, Resources.Deviation_lblDateIntervall + Data.FromDate.ToShortDateString() + " - " + Data.ToDate.AddDays(-1).ToShortDateString(), Data.SelectedFilter, "", true, true, 10f, 0.4f, false);
-            }
-            PrintUI.PrintReport(rpt, PrintType.PrintPreview);
-        }
-
-        public ICommand PrintTask
-        {
-            get { return new RelayCommand(ExecutePrintTask); }
         }
 
         public ICommand ExcelTask

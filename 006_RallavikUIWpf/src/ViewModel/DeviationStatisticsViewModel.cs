@@ -496,5 +496,36 @@ namespace Rallavik.UI.Wpf.ViewModel
             // The last argument is always 0 from this screen.
             return Controller.GetStatistics(opusViewID, businessID, employeeID, DateFromToYear.From, DateFromToYear.To, OnlyNotExported, 0);
         }
+
+        private void ExecutePrintTask()
+        {
+            // Data has to be filled by a fetch or an export before printing, because its
+            // properties are set here without a null check.
+            Data.FromDate = DateFromToYear.From;
+            Data.ToDate = DateFromToYear.To;
+            Data.SelectedFilter = GetSelectedFilterString();
+
+            ActiveReport rpt;
+            // Tab 0 prints the summed totals, and any other tab prints the per-patient table.
+            if (_selectedTab == 0)
+            {
+                rpt = new rptDeviationStatisticsSums(Data);
+                rpt.PageSettings.Orientation = PageOrientation.Portrait;
+            }
+            else
+            {
+                DataSet individualData = new DataSet();
+                individualData.Tables.Add(GetPatientDataTable());
+                // The end date is shown one day earlier than Data.ToDate, which suggests the
+                // stored end is exclusive. For example, a stored end of 2 March prints as 1 March.
+                rpt = new rptDynamicDataset(individualData, "IndividualData", GetRowStyles(individualData), false, Resources.Deviation_HeaderIndividualData, Resources.Deviation_lblDateIntervall + Data.FromDate.ToShortDateString() + " - " + Data.ToDate.AddDays(-1).ToShortDateString(), Data.SelectedFilter, "", true, true, 10f, 0.4f, false);
+            }
+            PrintUI.PrintReport(rpt, PrintType.PrintPreview);
+        }
+
+        public ICommand PrintTask
+        {
+            get { return new RelayCommand(ExecutePrintTask); }
+        }
     }
 }
