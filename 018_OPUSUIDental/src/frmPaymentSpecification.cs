@@ -886,7 +886,7 @@ namespace OPUS.UI.Dental
                     {
                         destinationPath = sf.FileName;
 
-                        OPUS.UI.General.rptDynamicDatasetUtils.ExportGridtoValueSeparatedFile(this.gridReimbursedClaim, this.Text, destinationPath, OPUS.UI.General.ValueSeparator.Semicolon);                      
+                        OPUS.UI.General.rptDynamicDatasetUtils.ExportGridtoValueSeparatedFile(this.gridReimbursedClaim, this.Text, destinationPath, OPUS.UI.General.ValueSeparator.SemiColon);                      
                     }
                 }
                 catch (Exception error)
