@@ -18,6 +18,7 @@ using GetMessageResponseType_V5 = OPUS.DataAccess.Dental.TandenV5.GetMessageResp
  
 namespace OPUS.DataAccess.Dental
 {
+    using Main = OPUS.Main;
     public partial class TandenFacade : Base
     {
         #region V5

@@ -24,6 +24,7 @@ using System.Web.Services.Configuration;
 
 namespace OPUS.DataAccess.Dental
 {
+    using Main = OPUS.Main;
     public partial class TandenFacade : Base
     {
         /* Begin Version 5 */

@@ -14,7 +14,7 @@ using log4net;
 
 namespace OPUS.DataAccess.Dental
 {
-    public partial class TandenFacade : OPUS.BusinessLogic.Base
+    public partial class TandenFacade : OPUS.DataAccess.Base
     {
         #region Synchrounos claimrequests
 

@@ -20,7 +20,7 @@ namespace OPUS.DataAccess.Dental {
     /// Externally visible facade for DataAccess module Tanden. Works towards Tanden WebService and Tanden database
     /// </summary>
 
-    public partial class TandenFacade : OPUS.General.Base {
+    public partial class TandenFacade : OPUS.DataAccess.Base {
 
 
         #region Version 6

@@ -5,6 +5,9 @@ using System.Linq;
 using OPUS.DataAccess.Dental.TandenV8;
 namespace OPUS.DataAccess.Dental
 {
+    using Tanden = OPUS.DataAccess.Dental;
+    using Database = OPUS.DataAccess.Dental;
+    using Main = OPUS.Main;
     public partial class TandenFacade : Base
     {
         #region Create
@@ -19,7 +22,7 @@ namespace OPUS.DataAccess.Dental
         public int CreateStatisticalVisit_V7(int patinetID, int rid, string clinicID, int teethCount, int untreatedTeethCount, string cause)
         {
             int result = 0;
-            OPUS.Database.StatisticalFetcher statisticalFetcher = new Database.StatisticalFetcher();
+            Database.StatisticalFetcher statisticalFetcher = new Database.StatisticalFetcher();
             DataTable untreatedVisits = statisticalFetcher.GetUnhandledTreatments(patinetID, rid);
             if (untreatedVisits.Rows.Count > 0)
             {
@@ -33,7 +36,7 @@ namespace OPUS.DataAccess.Dental
                     // The result counts created visits, one per distinct date; it stays zero when
                     // there are no unhandled treatments.
                     result++;
-                    OPUS.Database.StatisticalModifier stat = new Database.StatisticalModifier();
+                    Database.StatisticalModifier stat = new Database.StatisticalModifier();
                     int newStatC = stat.CreateSeStatisticalVisit(patinetID, clinicID, teethCount, untreatedTeethCount, statDate, cause);
                     foreach (DataRow dr in untreatedVisits.Rows)
                     {
@@ -69,12 +72,12 @@ namespace OPUS.DataAccess.Dental
         /// </summary>
         public void CreateStatisticalVisitTreatment_V7(int patientID, int record_ID, string diagnosisCode, string treatmentCode, string tooth, string position)
         {
-            OPUS.Database.StatisticalFetcher statisticalFetcher = new Database.StatisticalFetcher();
+            Database.StatisticalFetcher statisticalFetcher = new Database.StatisticalFetcher();
             // The visit id may be null when no unsent visit exists for the patient today; the
             // treatment row is still created, just without a visit link.
             int? seStatisticalVisitID = statisticalFetcher.GetUnSendStatisticalVisitByPatientAndDay(patientID);
 
-            OPUS.Database.StatisticalModifier stat = new Database.StatisticalModifier();
+            Database.StatisticalModifier stat = new Database.StatisticalModifier();
             //Skapa ny rad i SeStatisticalVisitTreatment
             stat.CreateSeStatisticalVisitTreatment(record_ID, seStatisticalVisitID, diagnosisCode, treatmentCode, tooth, position);
         }
@@ -226,7 +229,7 @@ namespace OPUS.DataAccess.Dental
 
             try
             {
-                Record.RecordModifier modifier = new Record.RecordModifier();
+                RecordModifier modifier = new RecordModifier();
                 modifier.LoginInfo = LoginInfo;
                 if (modifier.CreateSeTVR2008StartTreatmentRecord(ref sqlConn, ref sqlTransaction, employeeLicenseID, businessLicenseID, customerID, userID, dtmStartTreatmentDate, recordText, codeX) != 0)
                 {
@@ -256,7 +259,7 @@ namespace OPUS.DataAccess.Dental
 
             try
             {
-                Record.RecordModifier modifier = new Record.RecordModifier();
+                RecordModifier modifier = new RecordModifier();
                 modifier.LoginInfo = LoginInfo;
                 if (modifier.CreateSeTVR2008HighCostRecord(ref sqlConn, ref sqlTransaction, employeeLicenseID, businessLicenseID, customerID, userID, dtmCreateDate, dtmReferenceDate, recordText, state, amount, codeX) != 0)
                 {
@@ -547,53 +550,7 @@ namespace OPUS.DataAccess.Dental
             }
         }
 
-        public DataSet TandenCheckPatients_V8(string strUserSSN, int businessID, string clinicID, string orgNo, DataSet ds, string tableName, string columnNamePatientActorID, string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
-        {
-            DataSet resultDataSet = new DataSet();
 
-            // Each patient is checked on its own; any exception for a row is swallowed and that
-            // patient is simply missing from the merged result.
-            foreach (DataRow dr in ds.Tables[tableName].Rows)
-            {
-                try
-                {
-                    // The patient actor id column must hold an int; another type throws and that
-                    // row is skipped.
-                    int patientActorID = (int)dr[columnNamePatientActorID];
-                    string country = dr[columnNameCountry].ToString();
-                    string displayedPersonalNo = dr[columnNameDisplayedPersonalNo].ToString();
-                    string euCertificate = dr[columnNameEuCertificate].ToString();
-                    string passportNo = dr[columnNamePassportNo].ToString();
-
-
-                    ItemChoiceType1 identityType1 = ItemChoiceType1.socialsecuritynumber;
-                    ForeignIdentityType foreignIdentityType = new ForeignIdentityType();
-
-                    string identity = GetPatientIdentity_V8(patientActorID, ref identityType1, ref foreignIdentityType, country, displayedPersonalNo, euCertificate, passportNo);
-
-                    // The batch check always passes false for override24.
-                    DataSet newResult = TandenCheckPatient_V8(strUserSSN, businessID, clinicID, patientActorID, identity, foreignIdentityType, identityType1, orgNo, false);
-
-                    // Results from every patient are merged into one DataSet, so the tables
-                    // returned per patient must have compatible schemas.
-                    resultDataSet.Merge(newResult);
-                }
-                catch (Exception)
-                {
-                }
-            }
-            return resultDataSet;
-        }
-
-        public DataSet TandenCheckPatient_V8(string strUserSSN, int businessID, string clinicID, string orgNo, int patientActorID, string displayedPersonalNo, string country, string euCetrificate, string passportNumber, bool override24)
-        {
-            ItemChoiceType1 identityType1 = ItemChoiceType1.socialsecuritynumber;
-            ForeignIdentityType foreignIdentityType = new ForeignIdentityType();
-
-            string identity = GetPatientIdentity_V8(patientActorID, ref identityType1, ref  foreignIdentityType, country, displayedPersonalNo, euCetrificate, passportNumber);
-
-            return TandenCheckPatient_V8(strUserSSN, businessID, clinicID, patientActorID, identity, foreignIdentityType, identityType1, orgNo, override24);
-        }
 
         
 

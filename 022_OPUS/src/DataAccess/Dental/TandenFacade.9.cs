@@ -17,6 +17,8 @@ using System.Linq;
 
 namespace OPUS.DataAccess.Dental
 {
+    using General = OPUS.General;
+    using Main = OPUS.Main;
     public partial class TandenFacade : Base
     {
         #region Felsökningsmetoder

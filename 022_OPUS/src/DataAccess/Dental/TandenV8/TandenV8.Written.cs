@@ -1535,4 +1535,56 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
         }
 
     }
+
+    // The responsible-treatment and dentist-role members that TandenFacade.6 (TandenSubmitAndSaveClaimRequest_V8) sets and
+    // 018's UISeTVR2008.SetV8Parameters/009's DentalWebService pass, written from those callers (their member names).
+    public partial class SubmitClaimRequest6Type {
+        private TreatmentPerformedType treatmentperformedField;
+        
+        private DentistRoleType dentistroleField;
+        
+        [System.Xml.Serialization.XmlElementAttribute("treatment-performed")]
+        public TreatmentPerformedType treatmentperformed {
+            get {
+                return this.treatmentperformedField;
+            }
+            set {
+                this.treatmentperformedField = value;
+            }
+        }
+        
+        [System.Xml.Serialization.XmlElementAttribute("dentist-role")]
+        public DentistRoleType dentistrole {
+            get {
+                return this.dentistroleField;
+            }
+            set {
+                this.dentistroleField = value;
+            }
+        }
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum TreatmentPerformedType {
+        
+        Dentist,
+        
+        DentalHygienist,
+        
+        DentalTechnician,
+    }
+
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
+    public enum DentistRoleType {
+        
+        ChiefDentist_County,
+        
+        ChiefDentist_Region,
+        
+        Specialist_Dentist,
+        
+        Substitute,
+    }
 }

@@ -7,6 +7,7 @@ using OPUS.General;
 
 namespace OPUS.DataAccess.Dental
 {
+    using Main = OPUS.Main;
 	/// <summary>
 	/// This class creates a link between the web and the database concerning dental information.
 	/// </summary>

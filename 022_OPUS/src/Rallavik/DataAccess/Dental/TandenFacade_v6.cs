@@ -10,11 +10,12 @@ using System.Web.Services.Protocols;
 using OPUS.General;
 using OPUS.Main;
 using OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Tanden;
-using ExtensionMethods = OPUS.General.ExtensionMethods;
+// stands nowhere: using ExtensionMethods = OPUS.General.ExtensionMethods;
 using ClaimStatusType = OPUS.DataAccess.Dental.TandenV6.ClaimStatusType;
 
 namespace OPUS.DataAccess.Dental
 {
+    using Main = OPUS.Main;
 	/// <summary>
 	/// Handles dentalcare in TandenFacade.
 	/// </summary>

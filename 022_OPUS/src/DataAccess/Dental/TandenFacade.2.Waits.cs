@@ -1,0 +1,694 @@
+// Members moved unchanged out of TandenFacade.2.cs (s5-tanC): they wait for names or members that stand nowhere yet; the csproj line names what.
+using System;
+using System.Data;
+using System.Collections.Generic;
+using System.Data.SqlClient;
+using System.Xml.Serialization;
+using System.IO;
+using System.Runtime.Serialization.Formatters.Binary;
+using OPUS.General;
+using OPUS.Main;
+using OPUS.BusinessLogic.Helpers;
+using V2 = OPUS.DataAccess.Dental.TandenV2;
+using V3 = OPUS.DataAccess.Dental.TandenV3;
+using V4 = OPUS.DataAccess.Dental.TandenV4;
+using V5 = OPUS.DataAccess.Dental.TandenV5;
+using V6 = OPUS.DataAccess.Dental.TandenV6;
+using V7 = OPUS.DataAccess.Dental.TandenV7;
+
+namespace OPUS.DataAccess.Dental
+{
+    public partial class TandenFacade : Base
+    {
+        private void AddClaimResponseRow_V7(ref System.Data.DataSet ds, V7.ClaimResponseType response, DataRow drResponse)
+        {
+            DataRow drItemResult = null;
+            DataRow drClaimResponse = ds.Tables["ClaimResponse"].NewRow();
+            drClaimResponse["RequestID"] = new System.Guid(response.requestid);
+            drClaimResponse["ClaimID"] = response.claimid;
+            drClaimResponse["ReceivedTime"] = (DateTime)drResponse["ReceivedTime"];
+            // Paid is the starting status. It changes only when failed reimbursements are present.
+            drClaimResponse["ClaimStatus"] = (int)claimResponseTypes.Paid;
+            if (!string.IsNullOrEmpty(response.claimamount))
+            {
+                // decimal.Parse uses the current thread culture, so the decimal separator in
+                // claimamount must match that culture.
+                drClaimResponse["ClaimAmount"] = decimal.Parse(response.claimamount);
+            }
+            else
+            {
+                // A missing or empty claim amount is stored as 0, not DBNull. Because of this the
+                // column always holds a number for ClaimResponseType rows. The reverse-claim
+                // overloads leave ClaimAmount unset.
+                drClaimResponse["ClaimAmount"] = 0;
+            }
+            ds.Tables["ClaimResponse"].Rows.Add(drClaimResponse);
+            if (response.failedreimbursement != null)
+            {
+                for (int i = 0; i < response.failedreimbursement.Length; i++)
+                {
+                    drItemResult = ds.Tables["ItemResult"].NewRow();
+                    drItemResult["RequestID"] = new System.Guid(response.requestid);
+                    // Item ids are sent as the string form of Record_ID, so they are parsed back
+                    // to int here. A non-numeric id throws and stops the whole read.
+                    drItemResult["ItemID"] = int.Parse(response.failedreimbursement[i].itemid);
+                    drItemResult["ItemStatus"] = "D";
+                    drItemResult["ReimbursementComment"] = response.failedreimbursement[i].reimbursementcomment;
+                    ds.Tables["ItemResult"].Rows.Add(drItemResult);
+                }
+                // Set after the reply row has been added. The row is still live in the table, so
+                // the status is overwritten from Paid to ReimbursementFailed whenever the agency
+                // lists any failed item. An empty failedreimbursement array also counts, because
+                // only null is tested.
+                drClaimResponse["ClaimStatus"] = (int)claimResponseTypes.ReimbursementFailed;
+            }
+        }
+
+        /// <summary>
+        /// Creates a new OPUS.DataAccess.Dental.TandenV7.PreAssessmentSTBRequest3Type and populates it with data fetched from the database output parameter ds.
+        /// The request is sent out via the webservice and if successfully sent the SeClaimMessageID is returned.
+        /// Otherwise an exception is thrown by the method.
+        /// </summary>
+        /// <param name="strUserSSN">The social insurance number for the current user</param>
+        /// <param name="businessID">The business unit identifier</param>
+        /// <param name="organizationNo">The organization number</param>
+        /// <param name="ds">A dataset containing PreAssessmentClaim information in all 3 database tables</param>
+        /// <returns></returns>
+        public int TandenPreAssessmentSTBRequest_V7(string strUserSSN, int businessID, string organizationNo,
+            ref System.Data.DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo, string cause)
+        {
+            V7.PreAssessmentSTBRequest3Type request = new V7.PreAssessmentSTBRequest3Type();
+            #region Init Variables
+            OpusException webException = null;
+
+            V7.ResponseType response = null;
+            #endregion
+            try
+            {
+                #region Return Value 
+                #endregion
+
+                #region Webservice Objects
+                // -1 means nothing was sent, either because there was no claim message row or
+                // because the reply was not a receipt.
+                if (ds.Tables["SEClaimMessage"].Rows.Count < 1)
+                {
+                    return -1;
+                }
+                V7.ItemChoiceType5 patientIdentityType = V7.ItemChoiceType5.socialsecuritynumber;
+                V7.TandenService service = new V7.TandenService(UrlEndpoint, WSCriticalTimeout);
+                service.ClientCertificates.Add(GetTandenCertificate_V7(businessID));
+                #endregion
+
+                #region Variablers och Objekt
+                DataRow drFak = null;
+                string strFakID = "";
+                drFak = ds.Tables["SEClaimMessage"].Rows[0];
+                strFakID = GetPatientIdentity_V7((int)drFak["PatientActor_ID"], out patientIdentityType, country, displayedPersonalNo, euCertificate, passportNo);
+                #endregion
+
+                #region Receipt
+                request.shsinvokedinterface = V7.RequestTypeShsinvokedinterface.PreAssessmentSTBv3.ToString();
+                if (drFak["RequestID"] != DBNull.Value)
+                {
+                    request.requestid = drFak["RequestID"].ToString();
+                }
+                else
+                {
+                    request.requestid = Guid.NewGuid().ToString();
+                    drFak["RequestID"] = new Guid(request.requestid);
+                }
+                request.vendorname = this._vendorname;
+                request.productname = this._productname;
+                request.versionnumber = this._productVersion;
+                request.organizationnumber = organizationNo.Replace("-", "");
+                request.organizationnumber = request.organizationnumber.Replace(" ", "");
+                request.userid = strUserSSN.Replace("-", "");
+                request.externalid = request.requestid;
+                request.clinicid = Functions.NotDBNullInt(drFak["ClinicID"]).ToString();
+                request.Item = strFakID;
+                request.ItemElementName = patientIdentityType;
+                // Unlike the other requests, the special treatment cause is taken from the caller
+                // instead of from the row.
+                request.stbcause = cause;
+                #endregion
+
+                response = service.FKTVPreAssessmentSTBv3(request);
+                #region Respond
+                if (response == null)
+                {
+                    webException = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
+                }
+                else
+                {
+                    if (response.GetType() == typeof(V7.ErrorResponseType))
+                    {
+                        webException = GetOpusException_V7((V7.ErrorResponseType)response, true);
+                    }
+                }
+                #endregion
+            }
+            catch (Exception ex)
+            {
+                throw GetOpusException(ex);
+            }
+
+            if (webException != null)
+            {
+                throw webException;
+            }
+
+            try
+            {
+                if (response.GetType() == typeof(V7.ReceiptType))
+                {
+                    SqlTransaction trans = null;
+                    SqlConnection sqlCon = null;
+                    try
+                    {
+                        DataRow drSeClaimMessage = null;
+
+                        drSeClaimMessage = ds.Tables["SeClaimMessage"].Rows[0];
+                        drSeClaimMessage["PatientID"] = request.Item;
+                        drSeClaimMessage["RequestID"] = request.requestid;
+                        drSeClaimMessage["Submitted"] = true;
+                        drSeClaimMessage["SubmittedDate"] = DateTime.Now;
+                        drSeClaimMessage["PreAssessmentClaimStatus"] = 2;
+
+                        sqlCon = new SqlConnection(this.LoginInfo.ConnectionString);
+                        sqlCon.Open();
+                        trans = sqlCon.BeginTransaction();
+
+                        UpdateSeClaimMessageTable_V7(ref sqlCon, ref trans, ref ds);
+
+                        trans.Commit();
+
+                        // The id is read from the row after the save, so any value the database
+                        // assigned has been written back by then.
+                        return int.Parse(drSeClaimMessage["SeClaimMessageID"].ToString());
+                    }
+                    catch (Exception ex)
+                    {
+                        if (trans != null)
+                        {
+                            trans.Rollback();
+                        }
+                        throw ex;
+                    }
+                }
+                else
+                {
+                    return -1;
+                }
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Creates a new OPUS.DataAccess.Dental.TandenV7.StatisticalVisitRequest3Type and populates it with data from the visit row and its treatments.
+        /// The request is sent out via the webservice and if successfully sent the visit row is marked as submitted and saved.
+        /// Otherwise an exception is thrown by the method.
+        /// </summary>
+        /// <param name="strUserSSN">The social insurance number for the current user</param>
+        /// <param name="businessID">The business unit identifier</param>
+        /// <param name="organizationNo">The organization number</param>
+        /// <param name="row">The statistical visit row</param>
+        /// <param name="dataset">A dataset containing the treatments of the visit in its first table</param>
+        public void TandenStatisticalVisitRequest_V7(string strUserSSN, int businessID, string organizationNo, string clinicID, string country, string displayedPersonalNo, string euCertificate, string passportNo, DataRowView row, DataSet dataset)
+        {
+            V7.StatisticalVisitRequest3Type request = new V7.StatisticalVisitRequest3Type();
+            #region Init Variables
+            OpusException webException = null;
+
+            V7.ResponseType response = null;
+            #endregion
+            try
+            {
+                V7.ItemChoiceType7 patientIdentityType = V7.ItemChoiceType7.socialsecuritynumber;
+
+                string strFakID = "";
+                // PatientActor_ID is read through its text form and parsed, so the column may hold
+                // any type whose text is an integer.
+                strFakID = GetPatientIdentity_V7(int.Parse(row["PatientActor_ID"].ToString()), out patientIdentityType, country, displayedPersonalNo, euCertificate, passportNo);
+
+                #region Webservice Objects
+                V7.TandenService service = new V7.TandenService(UrlEndpoint, WSCriticalTimeout);
+                service.ClientCertificates.Add(GetTandenCertificate_V7(businessID));
+                #endregion
+
+                #region Variablers och Objekt
+                #endregion
+                #region Receipt
+                request.shsinvokedinterface = V7.RequestTypeShsinvokedinterface.StatisticalVisitv3.ToString();
+                // Each statistical visit gets a fresh request id. The id is not stored, so sending
+                // the same visit again is a new request.
+                request.requestid = System.Guid.NewGuid().ToString();
+                request.vendorname = this._vendorname;
+                request.productname = this._productname;
+                request.versionnumber = this._productVersion;
+                request.organizationnumber = organizationNo.Replace("-", "");
+                request.userid = strUserSSN.Replace("-", "");
+                request.clinicid = clinicID;
+                request.Item = strFakID;
+                request.ItemElementName = patientIdentityType;
+                // DateTime.Parse depends on the current culture when reading the text form of
+                // TreatmentDate.
+                request.date = DateTime.Parse(row["TreatmentDate"].ToString());
+                // The visit is flagged as an EU patient exactly when the identifier chosen is a
+                // foreign identity number.
+                request.eupatient = (patientIdentityType == V7.ItemChoiceType7.foreignidentitynumber);
+                // A sex value of 1 maps to male and every other number maps to female. A
+                // non-numeric value throws.
+                request.gender = (int.Parse(row["Sex"].ToString()) == 1 ? V7.Gender.male : V7.Gender.female);
+                request.cause = row["Cause"].ToString();
+
+                request.teethcount = row["TeethCount"].ToString();
+                request.untreatedteethcount = row["UntreatedTeethCount"].ToString();
+                // Treatments are read from the first table of the data set, whatever its name.
+                request.treatment = new V7.StatisticalVisitRequest3TypeTreatment[dataset.Tables[0].Rows.Count];
+
+                for (int j = 0; j < dataset.Tables[0].Rows.Count; j++)
+                {
+                    request.treatment[j] = new V7.StatisticalVisitRequest3TypeTreatment();
+                    request.treatment[j].itemid = dataset.Tables[0].Rows[j]["SeStatisticalVisitTreatmentsID"].ToString();
+                    request.treatment[j].diagnosis = dataset.Tables[0].Rows[j]["DiagnosisCode"].ToString();
+                    request.treatment[j].treatment = dataset.Tables[0].Rows[j]["TreatmentCode"].ToString();
+                    request.treatment[j].tooth = dataset.Tables[0].Rows[j]["Tooth"].ToString();
+                    request.treatment[j].position = dataset.Tables[0].Rows[j]["Position"].ToString();
+                }
+                #endregion
+
+                response = service.FKTVStatisticalVisitv3(request);
+                #region Respond
+                if (response == null)
+                {
+                    webException = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
+                }
+                else
+                {
+                    if (response.GetType() == typeof(V7.ErrorResponseType))
+                    {
+                        webException = GetOpusException_V7((V7.ErrorResponseType)response, true);
+                    }
+                }
+                #endregion
+            }
+            catch (Exception ex)
+            {
+                throw GetOpusException(ex);
+            }
+
+            if (webException != null)
+            {
+                throw webException;
+            }
+
+            try
+            {
+                if (response.GetType() == typeof(V7.ReceiptType))
+                {
+                    try
+                    {
+                        // On a receipt the visit row is marked submitted with an OK response and
+                        // an empty message, and it is saved without a shared transaction.
+                        row["SubmittedDate"] = DateTime.Now;
+                        row["Submitted"] = true;
+
+                        row["FKResponse"] = (int)SERequestResponse.OK;
+                        row["FKResponseMessage"] = "";
+
+                        var statMod = new StatisticalModifier();
+                        statMod.UpdateSeStatisticalVisit(row.Row);
+                    }
+                    catch (Exception ex)
+                    {
+                        throw ex;
+                    }
+                    return;
+                }
+                else
+                {
+                    return;
+                }
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Creates a new OPUS.DataAccess.Dental.TandenV7.PreAssessmentClaimRequest4Type and populates it with data fetched from the database output parameter ds.
+        /// The request is sent out via the webservice and if successfully sent a guid(call id) is returned.
+        /// Otherwise an exception is thrown by the method.
+        /// </summary>
+        /// <param name="strUserSSN">The social insurance number for the current user</param>
+        /// <param name="businessID">The business unit identifier</param>
+        /// <param name="organizationNo">The organization number</param>
+        /// <param name="ds">A dataset containing PreAssessmentClaim information in all 3 database tables</param>
+        /// <returns></returns>
+        public System.Guid TandenPreAssessmentClaimRequest_V7(string strUserSSN, int businessID, string organizationNo, ref System.Data.DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            V7.PreAssessmentClaimRequest4Type request = new V7.PreAssessmentClaimRequest4Type();
+            #region Init Variables
+            OpusException webException = null;
+
+            V7.ResponseType response = null;
+            #endregion
+
+            try
+            {
+                #region Return Value 
+                #endregion
+
+                #region Webservice Objects
+                // An empty claim message table returns Guid.Empty, and nothing is sent.
+                if (ds.Tables["SEClaimMessage"].Rows.Count < 1)
+                {
+                    return System.Guid.Empty;
+                }
+
+                V7.ItemChoiceType4 patientIdentityType = V7.ItemChoiceType4.socialsecuritynumber;
+                V7.TandenService service = new V7.TandenService(UrlEndpoint, WSCriticalTimeout);
+                service.ClientCertificates.Add(GetTandenCertificate_V7(businessID));
+                #endregion
+
+                #region Variablers och Objekt
+                DataRow drFak = null;
+                DataRow drFakRec = null;
+                string strFakID = "";
+                drFak = ds.Tables["SEClaimMessage"].Rows[0];
+                // Chooses which patient identifier is sent and sets which element name marks it:
+                // social security number, or one of the foreign or passport alternatives.
+                strFakID = GetPatientIdentity_V7((int)drFak["PatientActor_ID"], out patientIdentityType, country, displayedPersonalNo, euCertificate, passportNo);
+                #endregion
+
+                #region Receipt
+                if (drFak["RequestID"] != DBNull.Value)
+                {
+                    request.requestid = drFak["RequestID"].ToString();
+                }
+                else
+                {
+                    request.requestid = Guid.NewGuid().ToString();
+                    drFak["RequestID"] = new Guid(request.requestid);
+                }
+                // The external id is the same value as the request id, so the agency can return it
+                // for matching.
+                request.externalid = request.requestid;
+                request.productname = this._productname;
+                request.versionnumber = this._productVersion;
+                request.organizationnumber = organizationNo.Replace("-", "");
+                request.organizationnumber = request.organizationnumber.Replace(" ", "");
+
+                // OPUS-815 : Changed from decimal to int
+                request.clinicid = Functions.NotDBNullInt(drFak["ClinicID"]).ToString();
+                request.vendorname = this._vendorname;
+                request.userid = strUserSSN.Replace("-", "");
+                request.dentistid = Functions.NotDBNullString(drFak["ProviderSocialInsuranceNo"]).Replace("-", "");
+                request.shsinvokedinterface = V7.RequestTypeShsinvokedinterface.PreAssessmentClaimv4.ToString();
+                request.ItemElementName = patientIdentityType;
+                request.Item = strFakID;
+                request.reason = drFak["PreAssessmentReason"].ToString();
+                #endregion
+
+                #region Add Treatment records
+                // There is one treatment entry per row in SEClaimMessageTreatments. An empty table
+                // sends an empty array.
+                request.treatment = new V7.PreAssessmentClaimRequest4TypeTreatment[ds.Tables["SEClaimMessageTreatments"].Rows.Count];
+                for (int j = 0; j < ds.Tables["SEClaimMessageTreatments"].Rows.Count; j++)
+                {
+                    drFakRec = ds.Tables["SEClaimMessageTreatments"].Rows[j];
+                    request.treatment[j] = new V7.PreAssessmentClaimRequest4TypeTreatment();
+                    request.treatment[j].itemid = Functions.NotDBNullInt(drFakRec["Record_ID"]).ToString();
+                    // Diagnosis codes are left-padded with zeros to four characters, so "12" is
+                    // sent as "0012". Longer codes are sent unchanged.
+                    request.treatment[j].diagnosis = Functions.NotDBNullString(drFakRec["DiagnosisCode"]).PadLeft(4, '0');
+
+                    if (drFakRec["TreatmentCode"] != DBNull.Value)
+                    {
+                        request.treatment[j].treatment = Functions.NotDBNullString(drFakRec["TreatmentCode"]);
+                    }
+                    if (drFakRec["Tooth"] != DBNull.Value)
+                    {
+                        request.treatment[j].tooth = Functions.NotDBNullString(drFakRec["Tooth"]);
+                    }
+                    else
+                    {
+                        // A missing tooth is sent as "NA". A missing or empty position is also
+                        // sent as "NA". Treatment is left unset when it is null.
+                        request.treatment[j].tooth = "NA";
+                    }
+                    if (drFakRec["Position"] != DBNull.Value)
+                    {
+                        if (drFakRec["Position"].ToString().Length != 0)
+                        {
+                            request.treatment[j].position = Functions.NotDBNullString(drFakRec["Position"]);
+                        }
+                        else
+                        {
+                            request.treatment[j].position = "NA";
+                        }
+                    }
+                    else
+                    {
+                        request.treatment[j].position = "NA";
+                    }
+                    // The price is rounded to a whole number before it is sent. Math.Round on
+                    // decimal rounds half to even, so 10.5 becomes "10" and 11.5 becomes "12".
+                    request.treatment[j].price = Math.Round(Functions.NotDBNullDecimal(drFakRec["Price"])).ToString();
+                }
+                #endregion
+
+                response = service.FKTVPreAssessmentClaimv4(request);
+
+                #region Respond
+                if (response == null)
+                {
+                    webException = new OpusException("The webservice returned null-value!", OpusExceptionType.WebService);
+                }
+                else
+                {
+                    if (response.GetType() == typeof(V7.ErrorResponseType))
+                    {
+                        webException = GetOpusException_V7((V7.ErrorResponseType)response, true);
+                    }
+                }
+                #endregion
+            }
+            catch (Exception ex)
+            {
+                throw GetOpusException(ex);
+            }
+
+            if (webException != null)
+            {
+                throw webException;
+            }
+
+            try
+            {
+                #region Save Tanden
+                // Only a ReceiptType reply saves the row. Any other reply that is not an error
+                // returns Guid.Empty and stores nothing.
+                if (response.GetType() == typeof(V7.ReceiptType))
+                {
+                    SqlTransaction trans = null;
+                    SqlConnection sqlCon = null;
+                    try
+                    {
+                        #region Init Variables
+                        DataRow drSeClaimMessage = null;
+                        #endregion
+
+                        drSeClaimMessage = ds.Tables["SeClaimMessage"].Rows[0];
+                        // The patient identifier that was actually sent is stored, which may be a
+                        // foreign number or a passport number rather than a personal number.
+                        drSeClaimMessage["PatientID"] = request.Item;
+                        drSeClaimMessage["RequestID"] = request.requestid;
+                        drSeClaimMessage["Submitted"] = true;
+                        drSeClaimMessage["SubmittedDate"] = DateTime.Now;
+                        // Status 2 is stored on every accepted pre-assessment. The same value is
+                        // also used by the special treatment approval request.
+                        drSeClaimMessage["PreAssessmentClaimStatus"] = 2;
+
+                        sqlCon = new SqlConnection(this.LoginInfo.ConnectionString);
+                        sqlCon.Open();
+                        trans = sqlCon.BeginTransaction();
+
+                        UpdateSeClaimMessageTable_V7(ref sqlCon, ref trans, ref ds);
+
+                        // Unlike the reverse call, this method owns its connection and commits the
+                        // transaction itself before returning.
+                        trans.Commit();
+
+                        return new Guid(request.requestid);
+                    }
+                    catch (Exception ex)
+                    {
+                        if (trans != null)
+                        {
+                            trans.Rollback();
+                        }
+                        throw ex;
+                    }
+                }
+                else
+                {
+                    return System.Guid.Empty;
+                }
+                #endregion
+            }
+            catch (Exception ex)
+            {
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Turns stored, not-yet-handled agency replies of the Claim, ReverseClaim and
+        /// ReverseClaim2 kinds into three tables: ClaimResponse, ItemResult and CommentaryDetail.
+        /// Every row in these tables is keyed by RequestID. Guid.Empty is passed through to the
+        /// fetcher unchanged; how it is treated there is not decided here.
+        /// </summary>
+        public System.Data.DataSet GetSubmitClaimResponse_V7(int businessID, Guid requestID)
+        {
+            var fetcher = new TandenFetcher();
+
+            MemoryStream ms = null;
+            object obj = null;
+
+            V7.GetMessageResponseType GetMessageResponseTypeObject = null;
+            V7.ClaimResponseType TandenResponse = null;
+            V7.ReverseClaimResponseType ReverseTandenResponse = null;
+            V7.ReverseClaimResponse2Type ReverseTandenResponse2 = null;
+            V7.SubmitClaimResponse3Type SubmitTandenResponse = null;
+            V7.SubmitClaimResponse4Type SubmitTandenResponse4 = null;
+            V7.SubmitClaimResponse5Type SubmitTandenResponse5 = null;
+
+            fetcher.LoginInfo = this.LoginInfo;
+
+            List<FKResoponseType> responseTypes = new List<FKResoponseType>();
+            responseTypes.Add(FKResoponseType.Claim);
+            responseTypes.Add(FKResoponseType.ReverseClaim);
+            responseTypes.Add(FKResoponseType.ReverseClaim2);
+
+            // The fetcher is given the same LoginInfo as this facade, so it reads from the same
+            // database.
+            DataSet dsResponse = fetcher.GetUnhandeledMessagesByBusinessID_V3(businessID, responseTypes, requestID);
+            DataSet ws = new DataSet();
+            ws.Tables.Add(new DataTable("ClaimResponse"));
+            ws.Tables.Add(new DataTable("ItemResult"));
+            ws.Tables["ClaimResponse"].Columns.Add("RequestID", typeof(System.Guid));
+            ws.Tables["ClaimResponse"].Columns.Add("ClaimID", typeof(String));
+            ws.Tables["ClaimResponse"].Columns.Add("ClaimAmount", typeof(Decimal));
+            ws.Tables["ClaimResponse"].Columns.Add("MunicipalAmount", typeof(Decimal));
+            ws.Tables["ClaimResponse"].Columns.Add("ClaimStatus", typeof(String));
+            ws.Tables["ClaimResponse"].Columns.Add("ReceivedTime", typeof(DateTime));
+            ws.Tables["ItemResult"].Columns.Add("RequestID", typeof(System.Guid));
+            ws.Tables["ItemResult"].Columns.Add("ItemID", typeof(int));
+            ws.Tables["ItemResult"].Columns.Add("ItemStatus", typeof(String));
+            ws.Tables["ItemResult"].Columns.Add("ReimbursementComment", typeof(String));
+            ws.Tables.Add(new DataTable("CommentaryDetail"));
+            ws.Tables["CommentaryDetail"].Columns.Add("RequestID", typeof(System.Guid));
+            ws.Tables["CommentaryDetail"].Columns.Add("Id", typeof(int));
+            ws.Tables["CommentaryDetail"].Columns.Add("Code", typeof(int));
+            ws.Tables["CommentaryDetail"].Columns.Add("Commentary", typeof(String));
+
+            for (int i = 0; i < dsResponse.Tables["SeFKResponseMessage"].Rows.Count; i++)
+            {
+                BinaryFormatter bf = new BinaryFormatter();
+                bf.Binder = new BusinessLogicSerializationBinder();
+                ms = new MemoryStream((byte[])dsResponse.Tables["SeFKResponseMessage"].Rows[i]["XMLMessage"]);
+
+                // The binder decides which types the stored bytes may be turned back into. It must
+                // still accept the older V2 to V6 response types, or their saved messages will
+                // fail to load.
+                obj = bf.Deserialize(ms);
+
+                GetMessageResponseTypeObject = GetMessageResponseType_V7(obj);
+
+                if (GetMessageResponseTypeObject != null)
+                {
+                    #region ClaimResponse
+                    // Only the reply types tested below produce rows. A reply of any other type is
+                    // skipped without error.
+                    if (GetMessageResponseTypeObject.Item.GetType() == typeof(V7.ClaimResponseType))
+                    {
+                        TandenResponse = (V7.ClaimResponseType)GetMessageResponseTypeObject.Item;
+                        AddClaimResponseRow_V7(ref ws, TandenResponse, dsResponse.Tables["SeFKResponseMessage"].Rows[i]);
+
+                        ms.Close();
+                    }
+                    #endregion
+                    #region ReverseClaimResponse
+                    else if (GetMessageResponseTypeObject.Item.GetType() == typeof(V7.ReverseClaimResponseType))
+                    {
+                        ReverseTandenResponse = (V7.ReverseClaimResponseType)GetMessageResponseTypeObject.Item;
+                        AddClaimResponseRow_V7(ref ws, ReverseTandenResponse, dsResponse.Tables["SeFKResponseMessage"].Rows[i]);
+
+                        ms.Close();
+                    }
+                    #endregion
+                    #region ReverseClaimResponse2
+                    else if (GetMessageResponseTypeObject.Item.GetType() == typeof(V7.ReverseClaimResponse2Type))
+                    {
+                        ReverseTandenResponse2 = (V7.ReverseClaimResponse2Type)GetMessageResponseTypeObject.Item;
+                        AddClaimResponseRow_V7(ref ws, ReverseTandenResponse2, dsResponse.Tables["SeFKResponseMessage"].Rows[i]);
+
+                        ms.Close();
+                    }
+                    #endregion
+                    #region SubmitClaimResponse3
+                    else if (GetMessageResponseTypeObject.Item.GetType() == typeof(V7.SubmitClaimResponse3Type))
+                    {
+                        SubmitTandenResponse = (V7.SubmitClaimResponse3Type)GetMessageResponseTypeObject.Item;
+                        AddClaimResponseRow_V7(ref ws, SubmitTandenResponse, dsResponse.Tables["SeFKResponseMessage"].Rows[i]);
+
+                        ms.Close();
+                    }
+                    #endregion
+                    #region SubmitClaimResponse4
+                    else if (GetMessageResponseTypeObject.Item.GetType() == typeof(V7.SubmitClaimResponse4Type))
+                    {
+                        SubmitTandenResponse4 = (V7.SubmitClaimResponse4Type)GetMessageResponseTypeObject.Item;
+                        AddClaimResponseRow_V7(ref ws, SubmitTandenResponse4, dsResponse.Tables["SeFKResponseMessage"].Rows[i]);
+
+                        ms.Close();
+                    }
+                    #endregion
+                    #region SubmitClaimResponse5
+                    else if (GetMessageResponseTypeObject.Item.GetType() == typeof(V7.SubmitClaimResponse5Type))
+                    {
+                        SubmitTandenResponse5 = (V7.SubmitClaimResponse5Type)GetMessageResponseTypeObject.Item;
+                        AddClaimResponseRow_V7(ref ws, SubmitTandenResponse5, dsResponse.Tables["SeFKResponseMessage"].Rows[i]);
+
+                        ms.Close();
+                    }
+                    #endregion
+                }
+
+                // These are cleared on every pass so that one message's reply cannot be carried
+                // into the next iteration.
+                TandenResponse = null;
+                SubmitTandenResponse = null;
+                SubmitTandenResponse4 = null;
+                SubmitTandenResponse5 = null;
+                ReverseTandenResponse = null;
+                ReverseTandenResponse2 = null;
+            }
+            return ws;
+        }
+
+        /// <summary>
+        /// Reads the replies with Guid.Empty as the request id.
+        /// </summary>
+        public System.Data.DataSet GetSubmitClaimResponse_V7(int businessID)
+        {
+            return GetSubmitClaimResponse_V7(businessID, Guid.Empty);
+        }
+    }
+}
