@@ -346,6 +346,26 @@ namespace OPUS.DataAccess.Dental
         }
 
         
+        public void CheckPatients_V8(List<int> actors, int businessID, string clinicID, string userSSN, string orgNo, bool alwaysCheck)
+        {
+            TandenFetcher fetcher = new TandenFetcher();
+            fetcher.LoginInfo = LoginInfo;
+
+            DataSet actorsDS = fetcher.GetPatientFKSubmitInfo(actors);
+            string actorIdentity;
+            
+            foreach (DataRow row in actorsDS.Tables["Patient"].Rows)
+            {
+				TandenV8.ItemChoiceType1 patientIdentityType = TandenV8.ItemChoiceType1.socialsecuritynumber;
+				TandenV8.ForeignIdentityType foreignIdentity = new TandenV8.ForeignIdentityType();
+                
+				actorIdentity = GetPatientIdentity_V8(int.Parse(row["ActorID"].ToString()), ref patientIdentityType, ref foreignIdentity, 
+					row["Country"].ToString(), row["DisplayedPersonalNo"].ToString(), row["EuCertificateNo"].ToString(), row["PassportNo"].ToString());
+				
+				TandenCheckPatient_V8( userSSN, businessID, clinicID, int.Parse(row["ActorID"].ToString()), actorIdentity
+					, foreignIdentity, patientIdentityType, orgNo, alwaysCheck);
+            }
+        }
 
         #region [Update methods]
 

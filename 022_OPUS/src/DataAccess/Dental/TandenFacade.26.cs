@@ -412,6 +412,44 @@ namespace OPUS.DataAccess.Dental
         #endregion
 
         #region TestConnectivity
+        public Guid TandenTestConnectivity_V6(string strUserSSN, int businessID, string organizationNo)
+        {
+            RequestType request;
+            ReceiptType response;
+            if (!VerifyData_V6(organizationNo, strUserSSN, "33399699", "191212121212"))
+            {
+                return new Guid();
+            }
+            try
+            {
+                request = new OPUS.DataAccess.Dental.TandenV6.RequestType();
+                var client = new OPUS.DataAccess.Dental.TandenV6.TandenService(UrlEndpoint, WSDefaultTimeout);
+                client.ClientCertificates.Add(GetTandenCertificate_V6(businessID));
+
+
+                request.requestid = System.Guid.NewGuid().ToString();
+                request.productname = _productname;
+                request.versionnumber = _productVersion;
+                request.organizationnumber = organizationNo.Replace("-", "");
+                request.organizationnumber = request.organizationnumber.Replace(" ", "");
+                request.vendorname = _vendorname;
+                request.userid = strUserSSN.Replace("-", "");
+                request.shsinvokedinterface = RequestTypeShsinvokedinterface.TestConnectivity.ToString();
+                response = client.FKTVTestConnectivity(request);
+                if (response != null)
+                {
+                    return new Guid(response.requestid);
+                }
+                else
+                {
+                    return new Guid();
+                }
+            }
+            catch (Exception ex)
+            {
+                throw GetOpusException(ex);
+            }
+        }
 
         #endregion
 

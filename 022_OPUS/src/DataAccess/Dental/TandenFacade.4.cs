@@ -550,7 +550,53 @@ namespace OPUS.DataAccess.Dental
             }
         }
 
+        public DataSet TandenCheckPatients_V8(string strUserSSN, int businessID, string clinicID, string orgNo, DataSet ds, string tableName, string columnNamePatientActorID, string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
+        {
+            DataSet resultDataSet = new DataSet();
 
+            // Each patient is checked on its own; any exception for a row is swallowed and that
+            // patient is simply missing from the merged result.
+            foreach (DataRow dr in ds.Tables[tableName].Rows)
+            {
+                try
+                {
+                    // The patient actor id column must hold an int; another type throws and that
+                    // row is skipped.
+                    int patientActorID = (int)dr[columnNamePatientActorID];
+                    string country = dr[columnNameCountry].ToString();
+                    string displayedPersonalNo = dr[columnNameDisplayedPersonalNo].ToString();
+                    string euCertificate = dr[columnNameEuCertificate].ToString();
+                    string passportNo = dr[columnNamePassportNo].ToString();
+
+
+                    ItemChoiceType1 identityType1 = ItemChoiceType1.socialsecuritynumber;
+                    ForeignIdentityType foreignIdentityType = new ForeignIdentityType();
+
+                    string identity = GetPatientIdentity_V8(patientActorID, ref identityType1, ref foreignIdentityType, country, displayedPersonalNo, euCertificate, passportNo);
+
+                    // The batch check always passes false for override24.
+                    DataSet newResult = TandenCheckPatient_V8(strUserSSN, businessID, clinicID, patientActorID, identity, foreignIdentityType, identityType1, orgNo, false);
+
+                    // Results from every patient are merged into one DataSet, so the tables
+                    // returned per patient must have compatible schemas.
+                    resultDataSet.Merge(newResult);
+                }
+                catch (Exception)
+                {
+                }
+            }
+            return resultDataSet;
+        }
+
+        public DataSet TandenCheckPatient_V8(string strUserSSN, int businessID, string clinicID, string orgNo, int patientActorID, string displayedPersonalNo, string country, string euCetrificate, string passportNumber, bool override24)
+        {
+            ItemChoiceType1 identityType1 = ItemChoiceType1.socialsecuritynumber;
+            ForeignIdentityType foreignIdentityType = new ForeignIdentityType();
+
+            string identity = GetPatientIdentity_V8(patientActorID, ref identityType1, ref  foreignIdentityType, country, displayedPersonalNo, euCetrificate, passportNumber);
+
+            return TandenCheckPatient_V8(strUserSSN, businessID, clinicID, patientActorID, identity, foreignIdentityType, identityType1, orgNo, override24);
+        }
 
         
 

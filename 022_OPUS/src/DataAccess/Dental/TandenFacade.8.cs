@@ -106,6 +106,43 @@ namespace OPUS.DataAccess.Dental
 
 
         #region TandenTestConnectivity_V8
+        public Guid TandenTestConnectivity_V8(string strUserSSN, int businessID, string organizationNo)
+        {
+            if (!VerifyData_V8(organizationNo, strUserSSN, "33399699", "190001010008")) return Guid.Empty;
+
+            RequestType requestType;
+            ReceiptType receiptCheck;
+
+            try
+            {
+                requestType = new RequestType();
+                TandenService ws = new TandenService(UrlEndpoint, WSDefaultTimeout);
+                ws.ClientCertificates.Add(GetTandenCertificate_V8(businessID));
+                requestType.requestid = Guid.NewGuid().ToString();
+                requestType.productname = _productname;
+                requestType.versionnumber = _productVersion;
+                requestType.organizationnumber = organizationNo.Replace("-", "");
+                requestType.organizationnumber = requestType.organizationnumber.Replace(" ", "");
+                requestType.vendorname = _vendorname;
+                requestType.userid = strUserSSN.Replace("-", "");
+                requestType.shsinvokedinterface = RequestTypeShsinvokedinterface.TestConnectivity.ToString();
+
+                receiptCheck = ws.FKTVTestConnectivity(requestType);
+            }
+            catch (Exception ex)
+            {
+                throw GetOpusException(ex);
+            }
+
+            if (receiptCheck != null)
+            {
+                return new Guid(receiptCheck.requestid);
+            }
+            else
+            {
+                return Guid.Empty;
+            }
+        }
         #endregion
 
 

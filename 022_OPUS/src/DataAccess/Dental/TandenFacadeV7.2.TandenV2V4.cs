@@ -51,6 +51,36 @@ namespace OPUS.DataAccess.Dental
 			return resultSet;
 		}
 
+		public void CheckPatients_V7(List<int> actors, int businessID, string clinicID,
+			string userSSN, string orgNo, bool alwaysCheck)
+		{
+
+			TandenFetcher fetcher = new TandenFetcher();
+			fetcher.LoginInfo = this.LoginInfo;
+
+			ItemChoiceType1 patientIDType;
+
+			string patientIdentity;
+			foreach (DataRow dr in fetcher.GetPatientFKSubmitInfo(actors).Tables["Patient"].Rows)
+			{
+				patientIDType = ItemChoiceType1.socialsecuritynumber;
+				patientIdentity = this.GetPatientIdentity_V7(int.Parse(dr["ActorID"].ToString()),
+					ref patientIDType,
+					
+					dr["Country"].ToString(),
+					dr["DisplayedPersonalNo"].ToString(),
+					dr["EuCertificateNo"].ToString(),
+					dr["PassportNo"].ToString());
+				TandenCheckPatient_V7(userSSN,
+					businessID,
+					clinicID,
+					int.Parse(dr["ActorID"].ToString()),
+					patientIdentity,
+					patientIDType,
+					orgNo,
+					alwaysCheck);
+			}
+		}
 
 		public DataSet GetErrorResponse_V7(int businessID, System.Guid requestID)
 		{

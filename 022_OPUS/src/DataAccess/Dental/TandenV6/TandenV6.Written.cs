@@ -517,7 +517,7 @@ namespace OPUS.DataAccess.Dental.TandenV6 {
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
-    public partial class TestConnectivityResponseType : ResponseType {
+    public partial class TestConnectivityResponseType : ReceiptType { // a receipt, as in the V3 schema (TandenV3.Types.cs); the facade reads it as ReceiptType
     }
 
     [System.SerializableAttribute()]

@@ -221,6 +221,7 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.Data.Dental
                 Columns.Add("StbValidFrom", typeof(DateTime));
                 Columns.Add("StbValidTo", typeof(DateTime));
                 Columns.Add("PatientStbId", typeof(string));
+                Columns.Add("FKCommentary", typeof(string)); // the commentary of FK's CheckPatient answer (SeFKPatientActor.FKCommentary, varchar 500), set by the TandenFacade V5-V8 pieces
             }
 
             protected override DataTable CreateInstance()
@@ -321,6 +322,12 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.Data.Dental
             {
                 get { return (string)this["PatientStbId"]; }
                 set { this["PatientStbId"] = value; }
+            }
+
+            public string FKCommentary
+            {
+                get { return (string)this["FKCommentary"]; }
+                set { this["FKCommentary"] = value; }
             }
 
             public bool FKRegistered
