@@ -8,6 +8,7 @@ namespace OPUS.DataAccess.Dental
     using OPUS.General;
     using OPUS.DataAccess.Dental;
     using OPUS.Crypto;
+    using Convert = System.Convert;
     using System.Text.RegularExpressions;
     using System.Net;
     using OPUS.DataAccess.Dental.TandenV6;

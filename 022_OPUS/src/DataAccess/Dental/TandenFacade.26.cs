@@ -14,7 +14,7 @@ using System.Xml.Serialization;
 
 namespace OPUS.DataAccess.Dental
 {
-    public partial class TandenFacade : Dental.Base
+    public partial class TandenFacade : OPUS.DataAccess.Base
     {
         #region Claim and PreAssessment
         public DataSet ProcessClaimResponses_V6(int businessID, string clinicID, Guid requestID)
