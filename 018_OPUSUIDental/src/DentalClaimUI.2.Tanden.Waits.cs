@@ -1,6 +1,4 @@
-// Moved unchanged out of DentalClaimUI.2.Tanden.cs: members that wait for the FK Tanden V5-V8 schema types
-// (OPUS.DataAccess.Dental.TandenV5..V8, not yet in 022), for 009 DentalWebService members still left out (.Waits.cs pieces),
-// or for types that stand twice in 022 (ValidateClaimResponse3Type in TandenV3 and TandenV4).
+// Members of DentalClaimUI moved unchanged out of DentalClaimUI.2.Tanden.cs: they call FK Tanden members that still wait in 009/019 or names of another version (see the project file).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -17,24 +15,41 @@ namespace OPUS.UI.Dental
     public partial class UISeTVR2008 : BaseUI
     {
         /// <summary>
-        /// Kallar på metoden för att validera en begäran gentemot Tandvårdsförsäkringen V5
+        /// Sparar en Begäran då vi redan har ett svar från FK. V4
         /// </summary>
-        public OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type TandenValidateClaimRequest_V5(string organizationNumber, ref DataSet dsToValidate, FKClaimMode claimMode)
+        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType)
+        {
+            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V4(dsToValidate, claimResponseType);
+        }
+
+        /// <summary>
+        /// Spara ett validerat svar från TVR för Tandvårdsförsäkringen. V4
+        /// </summary>
+        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, decimal atbAmount, bool preassessment, decimal stbAmount = 0)
+        {
+            // stbAmount is 0 when callers leave it out.
+            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V4(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount);
+        }
+
+        /// <summary>
+        /// Kallar på metoden för att validera en begäran gentemot Tandvårdsförsäkringen V4
+        /// </summary>
+        public OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type TandenValidateClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate, FKClaimMode claimMode)
         {
             if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
             {
                 PatientHandler patientHnd = null;
 
                 int patientID = 0;
-                // As in V4, patientID is read only when there is exactly one claim row, and
-                // otherwise stays 0.
+                // patientID is read only when there is exactly one claim row. With none or several
+                // it stays 0, and 0 is then used as the actor ID.
                 if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
                 {
                     patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
                 }
 
-                // The active customer's handler is reused for their own claim. Any other patient
-                // gets a new handler.
+                // The active customer's handler is reused when the claim belongs to that customer.
+                // Any other patient gets a newly created handler.
                 if (patientID == SystemGlobal.Instance().ActiveCustomer.ActorID)
                 {
                     patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
@@ -44,412 +59,40 @@ namespace OPUS.UI.Dental
                     patientHnd = new PatientHandler(patientID, false);
                 }
 
-                return SystemGlobal.Instance().DentalWebService.TandenValidateClaimRequest_V5(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo, claimMode);
+                return SystemGlobal.Instance().DentalWebService.TandenValidateClaimRequest_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo, claimMode);
             }
 
-            // null means no patient is selected. ValidateRequest_V5 reads response.itemresult
-            // directly after this call.
+            // null means no patient is selected and nothing was validated.
+            // TandenValidateAndSaveClaimRequest_V4 treats it as "do not save".
             return null;
 
         }
 
         /// <summary>
-        /// Spara ett validerat svar från TVR för Tandvårdsförsäkringen. V5
+        /// Kallar på metoden som kontrollerar om den kända aktiva patienten finns registrerad hos FK och kan ta emot Tandvårsrequests
         /// </summary>
-        public DataSet TandenSaveClaimRequest_V5(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type claimResponseType, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, decimal atbAmount, bool preassessment, decimal stbAmount = 0)
-        {
-            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V5(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount);
-        }
-
-        /// <summary>
-        /// Sparar en Begäran då vi redan har ett svar från FK. V5
-        /// </summary>
-        public DataSet TandenSaveClaimRequest_V5(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type claimResponseType)
-        {
-            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V5(dsToValidate, claimResponseType);
-        }
-
-        /// <summary>
-        /// Anropar metoden för att göra förhandsbesked enligt TVRgränssnitt V4
-        /// </summary>
-        public Guid TandenPreAssessmentClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate)
+        /// <returns>dataset med 1 rad</returns>
+        public DataSet TandenCheckPatient_V5()
         {
             if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
             {
-                PatientHandler patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
-                int patientID = 0;
-                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
-                {
-                    patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
-                }
-                // A pre-assessment is sent only for the active customer. A claim for any other
-                // patient returns Guid.Empty without calling the service.
-                if (patientID != patientHnd.Data.ActorID)
-                {
-                    return Guid.Empty;
-                }
-                return SystemGlobal.Instance().DentalWebService.TandenPreAssessmentClaimRequest_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo);
-            }
-            // Guid.Empty also signals that no patient was selected.
-            return Guid.Empty;
-        }
+                OpusGlobal systemGlobal = SystemGlobal.Instance();
+                // The active customer is cast to Patient to reach its country code, EU certificate
+                // and passport number.
+                Patient patient = (Patient)systemGlobal.ActiveCustomer;
 
-        private DataSet SubmitAndSaveClaimRequests_V4(int businessID, string orgNo, DataSet ds, string tableName, string columnNamePatientActorID,
-                                                      string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
-        {
-            string country;
-            string swedishIDNo;
-            string euCertificationNo;
-            string passportNo;
-            int clinicID;
-            DateTime dateToCompare;
-            DataRow row;
-            country = null;
-            swedishIDNo = null;
-            euCertificationNo = null;
-            passportNo = null;
-            clinicID = 0;
-            dateToCompare = DateTime.Now;
-            row = null;
-
-            // Clone copies tables, relations and constraints but no rows.
-            DataSet returnSet = ds.Clone();
-            DataSet resultSet = new DataSet();
-
-            int i = 0;
-
-            // The table names here differ only in case ("SEClaimMessage", "SeClaimMessage").
-            // Lookup by name ignores case as long as no two tables differ only in case.
-            foreach (DataRow rowToSubmit in ds.Tables["SEClaimMessage"].Rows)
-            {
-                // The claim and its treatments are copied into returnSet before any check, so rows
-                // that are not sent still appear in the result.
-                returnSet.Tables["SEClaimMessage"].ImportRow(rowToSubmit);
-
-                // GetChildRows follows the relation named "SEClaimMessageTreatments", so only this
-                // claim's treatments are copied.
-                foreach (DataRow treatmentsRowToImport in rowToSubmit.GetChildRows("SEClaimMessageTreatments"))
-                {
-                    returnSet.Tables["SEClaimMessageTreatments"].ImportRow(treatmentsRowToImport);
-                }
-
-                // A claim whose PatientActor_ID matches no row in the customer table is kept in
-                // the result but never sent, and it gets no row error. The filter is built by
-                // joining the column name with the raw ID value.
-                DataRow[] customerData = ds.Tables[tableName].Select(columnNamePatientActorID + " = " + rowToSubmit["PatientActor_ID"]);
-
-
-                if (customerData.Length != 0)
-                {
-
-
-                    row = customerData[0];
-
-                    country = row[columnNameCountry].ToString();
-                    swedishIDNo = row[columnNameDisplayedPersonalNo].ToString();
-                    euCertificationNo = row[columnNameEuCertificate].ToString();
-                    passportNo = row[columnNamePassportNo].ToString();
-
-                    clinicID = (int)rowToSubmit["ClinicID"];
-                    dateToCompare = (DateTime)rowToSubmit["CreatedDate"];
-
-                    try
-                    {
-                        // A claim is sent only when CountPreviousClaims reports zero for this
-                        // clinic, personal number and the claim's CreatedDate. Otherwise the row
-                        // gets an error telling the user to send the earlier claims first.
-                        if (SystemGlobal.Instance().DentalWebService.CountPreviousClaims(clinicID, swedishIDNo, dateToCompare, true) == 0)
-                        {
-                            returnSet = SystemGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest_V4(businessID, orgNo, i, returnSet, country, swedishIDNo, euCertificationNo, passportNo);
-                        }
-                        else
-                        {
-                            rowToSubmit.RowError = "Det finns räkningar för denna patient på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan denna rad kan skickas!";
-                        }
-                    }
-                    catch (OpusException error)
-                    {
-                        HandleError(error);
-                        // The error is set on the row of the incoming set, after that row has
-                        // already been imported into returnSet.
-                        rowToSubmit.RowError = error.Message;
-
-                        if (DialogResult.No == UserMessage.ShowQuestion("Vill du fortsätta med listan?"))
-                        {
-                            // Merging before returning keeps the rows handled so far, including
-                            // the one that failed, when the user stops the list.
-                            resultSet.Merge(returnSet);
-                            return resultSet;
-                        }
-                    }
-
-
-
-                }
-                // i counts every source claim row, including rows skipped for missing customer
-                // data or for earlier unsent claims. Each pass imports exactly one claim row into
-                // returnSet, so i points at the row just imported as long as the set returned by
-                // the web service keeps all earlier rows.
-                i++;
-                // The first Merge copies the schema into the empty resultSet. Where the tables
-                // have a primary key, later merges update rows that are already there instead of
-                // adding them again.
-                resultSet.Merge(returnSet);
+                return systemGlobal.DentalWebService.TandenCheckPatient_V5(systemGlobal.ActiveBusiness.ActorID,
+                                                                           systemGlobal.ActiveBusiness.OrgNo,
+                                                                           systemGlobal.ActiveCustomer.ActorID,
+                                                                           systemGlobal.ActiveCustomer.DisplayedPersonalNo,
+                                                                           patient.CountryCode,
+                                                                           patient.EUCertificateNo,
+                                                                           patient.PassportNo,
+                                                                           false);
             }
 
-            return resultSet;
-        }
-
-        /// <summary>
-        /// Skickar in abonnemangsbegäran TVR2008 version V4
-        /// </summary>
-        public DialogResult TandenSubmitDentalCareContracts_V4(DataSet dsContracts)
-        {
-            OpusGlobal opusGlobal = OpusGlobal.Instance();
-            DialogResult accept = UserMessage.ShowQuestion(GetTestimonalMessage());
-            if (accept != DialogResult.Yes)
-            {
-                return accept;
-            }
-
-            PatientHandler ph = null;
-            DataRow row = null;
-            List<string> diagnosis = new List<string>();
-            string pOrgNo = opusGlobal.ActiveBusiness.OrgNo;
-            // int.Parse throws FormatException when the active clinic number is not a plain
-            // integer.
-            int activeClinicID = int.Parse(opusGlobal.ActiveBusiness.ClinicNo);
-
-            int clinicID = 0;
-            int patientActorID = 0;
-
-            for (int i = 0; i < dsContracts.Tables["SeDentalCareContract"].Rows.Count; i++)
-            {
-                row = dsContracts.Tables["SeDentalCareContract"].Rows[i];
-
-                string organizationNumber = Functions.NotDBNullString(row["OrganizationNumber"]);
-                clinicID = Functions.NotDBNullInt(row["ClinicID"]);
-
-                // Organization numbers are compared with dashes removed, so "12-34" matches
-                // "1234". The throw stops the whole loop, and contracts in earlier rows have
-                // already been sent.
-                if (organizationNumber.Replace("-", "") != pOrgNo.Replace("-", "") || clinicID != activeClinicID)
-                {
-                    throw new OpusException("Aktiv klinik försöker skicka en annan kliniks abonnemang till Försäkringskassan");
-                }
-
-                // Rows that already have a SubmitDate are skipped entirely. ph is set only for
-                // unsent rows, and both sending branches below require that as well.
-                if (row["SubmitDate"] == DBNull.Value)
-                {
-                    patientActorID = int.Parse(row["PatientActor_ID"].ToString());
-                    if (patientActorID == opusGlobal.ActiveCustomer.ActorID)
-                    {
-                        ph = (PatientHandler)opusGlobal.ActiveCustomerHandler;
-                    }
-                    else
-                    {
-                        ph = new PatientHandler(patientActorID, false);
-                    }
-                }
-
-                // With no DentalCareContractID yet, the row is sent as a new contract together
-                // with the diagnosis codes collected for it.
-                if (row["SubmitDate"] == DBNull.Value && row["DentalCareContractID"] == DBNull.Value)
-                {
-                    foreach (DataRow diagnosisRow in dsContracts.Tables["SeDentalCareContractDiagnosis"].Select("SeDentalCareContract_ID = " + row["SeDentalCareContractID"].ToString()))
-                    {
-                        diagnosis.Add(diagnosisRow["DiagnosisCode"].ToString());
-                    }
-                    opusGlobal.DentalWebService.TandenSubmitDentalCareContract_V4(row, diagnosis, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
-                }
-                else if (row["SubmitDate"] == DBNull.Value && row["DentalCareContractID"] != DBNull.Value)
-                {
-                    // An existing contract with a cancellation or a changed end date is sent as a
-                    // modification. Otherwise it is sent as a subscription update.
-                    if (row["CancelContract"] != DBNull.Value || row["ChangedEndDate"] != DBNull.Value)
-                    {
-                        // Each call gets a one-row copy of the set, so the service sees only this
-                        // contract. Rows[0] of Tables[0] is that row only while
-                        // SeDentalCareContract is the first table in the schema.
-                        DataSet dscsi = dsContracts.Clone();
-                        dscsi.Tables["SeDentalCareContract"].ImportRow(row);
-                        opusGlobal.DentalWebService.TandenModifyDentalCareContract_V4(dscsi.Tables[0].Rows[0], ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
-                    }
-                    else
-                    {
-                        DataSet dscsi = dsContracts.Clone();
-                        dscsi.Tables["SeDentalCareContract"].ImportRow(row);
-                        opusGlobal.DentalWebService.TandenUpdateSubscription_V4(int.Parse(row["Business_ID"].ToString()), pOrgNo, ref dscsi, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
-                    }
-                }
-                // The diagnosis list is shared across rows and is emptied here. Without this, the
-                // codes of one contract would be sent with the next.
-                diagnosis.Clear();
-            }
-
-            // accept is always Yes here, because any other answer leaves the method before a row
-            // is read.
-            return accept;
-        }
-
-        /// <summary>
-        /// Kallar på metoden för att skicka en ny begäran gentemot Försäkringskassans Tandvårdsförsäkring V4
-        /// </summary>
-        public DialogResult TandenSubmitAndSaveClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate)
-        {
-
-            DialogResult accept = UserMessage.ShowQuestion(GetTestimonalMessage());
-            if (DialogResult.Yes == accept)
-            {
-
-                PatientHandler patientHnd = null;
-
-                int patientID = 0;
-                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
-                {
-                    patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
-                }
-
-                if (patientID == SystemGlobal.Instance().ActiveCustomer.ActorID)
-                {
-                    patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
-                }
-                else
-                {
-                    patientHnd = new PatientHandler(patientID, false);
-                }
-
-
-                // Index 0 refers to the first claim row of the set.
-                dsToValidate = SystemGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, 0, dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo);
-            }
-            else
-            {
-
-                // On any answer other than Yes nothing is sent and dsToValidate is left unchanged.
-                // The warning tells the user the request is stored but not sent.
-                UserMessage.ShowWarning("\n\n\n\n\n\nObservera att begäran nu är sparad men är INTE skickad till FK!\n\n\n\n\n\n\n\n\n\n");
-            }
-
-
-            return accept;
-        }
-
-        /// <summary>
-        /// Anropar metoden som plockar äskandesvar för klinik. V4
-        /// </summary>
-        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID)
-        {
-            return SystemGlobal.Instance().DentalWebService.ProcessClaimResponses_V4(businessID, clinicID);
-        }
-
-        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID, Guid requestID)
-        {
-            return SystemGlobal.Instance().DentalWebService.ProcessClaimResponses_V4(businessID, clinicID, requestID);
-        }
-
-        /// <summary>
-        /// Anropar metoden som hanterar inskickade abonnemang.
-        /// </summary>
-        public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
-        {
-            return SystemGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V4(businessID, clinicID);
-        }
-
-        /// <summary>
-        /// Hämtar ett responsemeddelande för utbetalningsmeddelande. V4.
-        /// </summary>
-        public DataSet GetSeFKResponseMessageByID_V4(int SeFKResponseMessageID)
-        {
-            return SystemGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID_V4(SeFKResponseMessageID);
-        }
-
-        /// <summary>
-        /// Raderar metaddatat som detaljerar utbetalningen. V4
-        /// </summary>
-        public bool DeletePaymentSpecificationByID_V4(int SeFKResponseMessageID)
-        {
-            return SystemGlobal.Instance().DentalWebService.DeletePaymentSpecificationByID_V4(SeFKResponseMessageID);
-        }
-
-        /// <summary>
-        /// Kallar på metoden som uppdaterar Grupp 5 fältet.
-        /// </summary>
-        public bool UpdateClaimIDBySeClaimMessageID_V4(int SeClaimMessageID, string newClaimID)
-        {
-            bool returnBool = true;
-
-            try
-            {
-                // Any exception is shown to the user and turned into false, so it never reaches
-                // the caller.
-                returnBool = SystemGlobal.Instance().DentalWebService.UpdateClaimIDBySeClaimMessageID_V4(SeClaimMessageID, newClaimID);
-            }
-            catch (Exception error)
-            {
-                UserMessage.ShowError(error.Message);
-                returnBool = false;
-            }
-            return returnBool;
-        }
-
-        /// <summary>
-        /// Anropar metoden för Försäkringskassans uundandragliga kontroll av systemintegritet mm, enligt V4
-        /// </summary>
-        public Guid TandenTestRoundTrip_V4(string organizationNo, string clinicID, string dentistID)
-        {
-            // An active business with a positive ActorID is required. Otherwise Guid.Empty is
-            // returned and nothing is sent.
-            if (SystemGlobal.Instance().ActiveBusiness.ActorID > 0)
-            {
-                return SystemGlobal.Instance().DentalWebService.TandenTestRoundTrip_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNo, clinicID, dentistID);
-            }
-            return Guid.Empty;
-        }
-
-        /// <summary>
-        /// Anropar metoden som plockar fram svarsmeddelanden avseende inskickade begäran.
-        /// </summary>
-        public DataSet TandenGetSubmitClaimResponse_V4(int businessID)
-        {
-            return SystemGlobal.Instance().DentalWebService.TandenGetSubmitClaimResponse_V4(businessID);
-        }
-
-        /// <summary>
-        /// Kallar på metoden som skickar in statistiska besök. V4.
-        /// </summary>
-        internal void SubmitStatisticalVisits_V4(DataView dataView)
-        {
-            // An empty view returns before the status window is created.
-            if (dataView.Count < 1)
-            {
-                return;
-            }
-
-            OPUS.UI.General.frmSynchronousStatusInfo synchStatus = new General.frmSynchronousStatusInfo(1);
-            synchStatus.Show();
-            try
-            {
-                foreach (System.Data.DataRowView rowToSubmit in dataView)
-                {
-                    // int.Parse throws when SeStatisticalVisitID is not a plain integer.
-                    DataSet ds = GetStatisticalVisitsToSubmit_V4(int.Parse(rowToSubmit["SeStatisticalVisitID"].ToString()));
-                    // A visit whose lookup gives no rows in the first table is skipped without a
-                    // message.
-                    if (ds.Tables[0].Rows.Count > 0)
-                    {
-                        SystemGlobal.Instance().DentalWebService.TandenStatisticalVisitRequest_V4(rowToSubmit, ds);
-                    }
-                }
-                synchStatus.Close();
-            }
-            catch (Exception error)
-            {
-                // The status window is closed on both paths before the error is passed on.
-                synchStatus.Close();
-                throw error;
-            }
+            // null when no patient is selected.
+            return null;
         }
 
         public object ValidateRequest_V5(
@@ -582,102 +225,102 @@ namespace OPUS.UI.Dental
         }
 
         /// <summary>
-        /// Kallar på metoden som kontrollerar om den kända aktiva patienten finns registrerad hos FK och kan ta emot Tandvårsrequests
+        /// Kallar på metoden som skickar in statistiska besök. V4.
         /// </summary>
-        /// <returns>dataset med 1 rad</returns>
-        public DataSet TandenCheckPatient_V5()
+        internal void SubmitStatisticalVisits_V4(DataView dataView)
         {
-            if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
+            // An empty view returns before the status window is created.
+            if (dataView.Count < 1)
             {
-                OpusGlobal systemGlobal = SystemGlobal.Instance();
-                // The active customer is cast to Patient to reach its country code, EU certificate
-                // and passport number.
-                Patient patient = (Patient)systemGlobal.ActiveCustomer;
-
-                return systemGlobal.DentalWebService.TandenCheckPatient_V5(systemGlobal.ActiveBusiness.ActorID,
-                                                                           systemGlobal.ActiveBusiness.OrgNo,
-                                                                           systemGlobal.ActiveCustomer.ActorID,
-                                                                           systemGlobal.ActiveCustomer.DisplayedPersonalNo,
-                                                                           patient.CountryCode,
-                                                                           patient.EUCertificateNo,
-                                                                           patient.PassportNo,
-                                                                           false);
+                return;
             }
 
-            // null when no patient is selected.
-            return null;
-        }
-
-        public DataSet RegisterPatient_V5(string orgNo, string country, int actorID, string surname, string name, DateTime birthdate, string displayedPersonalNo, string euCertificate, string passportNo)
-        {
-            DataSet ds = null;
-            // null when the user does not confirm, and then nothing is sent.
-            if (DialogResult.Yes == UserMessage.ShowQuestion(GetTestimonalMessage()))
+            OPUS.UI.General.frmSynchronousStatusInfo synchStatus = new General.frmSynchronousStatusInfo(1);
+            synchStatus.Show();
+            try
             {
-                ds = OPUS.Global.OpusGlobal.Instance().DentalWebService.TandenRegisterPatient_V5(OpusGlobal.Instance().ActiveBusiness.ActorID, orgNo, country, actorID, surname, name, birthdate, displayedPersonalNo, euCertificate, passportNo);
+                foreach (System.Data.DataRowView rowToSubmit in dataView)
+                {
+                    // int.Parse throws when SeStatisticalVisitID is not a plain integer.
+                    DataSet ds = GetStatisticalVisitsToSubmit_V4(int.Parse(rowToSubmit["SeStatisticalVisitID"].ToString()));
+                    // A visit whose lookup gives no rows in the first table is skipped without a
+                    // message.
+                    if (ds.Tables[0].Rows.Count > 0)
+                    {
+                        SystemGlobal.Instance().DentalWebService.TandenStatisticalVisitRequest_V4(rowToSubmit, ds);
+                    }
+                }
+                synchStatus.Close();
             }
-            return ds;
+            catch (Exception error)
+            {
+                // The status window is closed on both paths before the error is passed on.
+                synchStatus.Close();
+                throw error;
+            }
         }
 
         /// <summary>
-        /// Anropar metoden för att göra förhandsbesked enligt TVRgränssnitt V5
+        /// Anropar metoden som plockar fram svarsmeddelanden avseende inskickade begäran.
         /// </summary>
-        public Guid TandenPreAssessmentClaimRequest_V5(string organizationNumber, ref DataSet dsToValidate)
+        public DataSet TandenGetSubmitClaimResponse_V4(int businessID)
         {
-            if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
+            return SystemGlobal.Instance().DentalWebService.TandenGetSubmitClaimResponse_V4(businessID);
+        }
+
+        /// <summary>
+        /// Anropar metoden för Försäkringskassans uundandragliga kontroll av systemintegritet mm, enligt V4
+        /// </summary>
+        public Guid TandenTestRoundTrip_V4(string organizationNo, string clinicID, string dentistID)
+        {
+            // An active business with a positive ActorID is required. Otherwise Guid.Empty is
+            // returned and nothing is sent.
+            if (SystemGlobal.Instance().ActiveBusiness.ActorID > 0)
             {
-                PatientHandler patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
-                int patientID = 0;
-                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
-                {
-                    patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
-                }
-                // Only the active customer's claim is sent. Any other patient returns Guid.Empty.
-                if (patientID != patientHnd.Data.ActorID)
-                {
-                    return Guid.Empty;
-                }
-                return SystemGlobal.Instance().DentalWebService.TandenPreAssessmentClaimRequest_V5(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo);
+                return SystemGlobal.Instance().DentalWebService.TandenTestRoundTrip_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNo, clinicID, dentistID);
             }
             return Guid.Empty;
         }
 
         /// <summary>
-        /// Validerar OCH sparar en Begäran. V5
+        /// Anropar metoden som hanterar inskickade abonnemang.
         /// </summary>
-        public DataSet TandenValidateAndSaveClaimRequest_V5(string organizationNumber, DataSet dsToValidate, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
+        public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
         {
-            OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type response = TandenValidateClaimRequest_V5(organizationNumber, ref dsToValidate, claimMode);
+            return SystemGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V4(businessID, clinicID);
+        }
 
-            // On null nothing is saved and the set is returned unchanged. stbAmount keeps its
-            // default of 0.
-            if (response != null)
-            {
-                return TandenSaveClaimRequest_V5(dsToValidate, response, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment);
-            }
-            return dsToValidate;
-
+        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID, Guid requestID)
+        {
+            return SystemGlobal.Instance().DentalWebService.ProcessClaimResponses_V4(businessID, clinicID, requestID);
         }
 
         /// <summary>
-        /// Kallar på metoden för att validera en begäran gentemot Tandvårdsförsäkringen V4
+        /// Anropar metoden som plockar äskandesvar för klinik. V4
         /// </summary>
-        public OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type TandenValidateClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate, FKClaimMode claimMode)
+        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID)
         {
-            if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
+            return SystemGlobal.Instance().DentalWebService.ProcessClaimResponses_V4(businessID, clinicID);
+        }
+
+        /// <summary>
+        /// Kallar på metoden för att skicka en ny begäran gentemot Försäkringskassans Tandvårdsförsäkring V4
+        /// </summary>
+        public DialogResult TandenSubmitAndSaveClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate)
+        {
+
+            DialogResult accept = UserMessage.ShowQuestion(GetTestimonalMessage());
+            if (DialogResult.Yes == accept)
             {
+
                 PatientHandler patientHnd = null;
 
                 int patientID = 0;
-                // patientID is read only when there is exactly one claim row. With none or several
-                // it stays 0, and 0 is then used as the actor ID.
                 if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
                 {
                     patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
                 }
 
-                // The active customer's handler is reused when the claim belongs to that customer.
-                // Any other patient gets a newly created handler.
                 if (patientID == SystemGlobal.Instance().ActiveCustomer.ActorID)
                 {
                     patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
@@ -687,30 +330,298 @@ namespace OPUS.UI.Dental
                     patientHnd = new PatientHandler(patientID, false);
                 }
 
-                return SystemGlobal.Instance().DentalWebService.TandenValidateClaimRequest_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo, claimMode);
+
+                // Index 0 refers to the first claim row of the set.
+                dsToValidate = SystemGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, 0, dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo);
+            }
+            else
+            {
+
+                // On any answer other than Yes nothing is sent and dsToValidate is left unchanged.
+                // The warning tells the user the request is stored but not sent.
+                UserMessage.ShowWarning("\n\n\n\n\n\nObservera att begäran nu är sparad men är INTE skickad till FK!\n\n\n\n\n\n\n\n\n\n");
             }
 
-            // null means no patient is selected and nothing was validated.
-            // TandenValidateAndSaveClaimRequest_V4 treats it as "do not save".
+
+            return accept;
+        }
+
+        /// <summary>
+        /// Skickar in abonnemangsbegäran TVR2008 version V4
+        /// </summary>
+        public DialogResult TandenSubmitDentalCareContracts_V4(DataSet dsContracts)
+        {
+            OpusGlobal opusGlobal = OpusGlobal.Instance();
+            DialogResult accept = UserMessage.ShowQuestion(GetTestimonalMessage());
+            if (accept != DialogResult.Yes)
+            {
+                return accept;
+            }
+
+            PatientHandler ph = null;
+            DataRow row = null;
+            List<string> diagnosis = new List<string>();
+            string pOrgNo = opusGlobal.ActiveBusiness.OrgNo;
+            // int.Parse throws FormatException when the active clinic number is not a plain
+            // integer.
+            int activeClinicID = int.Parse(opusGlobal.ActiveBusiness.ClinicNo);
+
+            int clinicID = 0;
+            int patientActorID = 0;
+
+            for (int i = 0; i < dsContracts.Tables["SeDentalCareContract"].Rows.Count; i++)
+            {
+                row = dsContracts.Tables["SeDentalCareContract"].Rows[i];
+
+                string organizationNumber = Functions.NotDBNullString(row["OrganizationNumber"]);
+                clinicID = Functions.NotDBNullInt(row["ClinicID"]);
+
+                // Organization numbers are compared with dashes removed, so "12-34" matches
+                // "1234". The throw stops the whole loop, and contracts in earlier rows have
+                // already been sent.
+                if (organizationNumber.Replace("-", "") != pOrgNo.Replace("-", "") || clinicID != activeClinicID)
+                {
+                    throw new OpusException("Aktiv klinik försöker skicka en annan kliniks abonnemang till Försäkringskassan");
+                }
+
+                // Rows that already have a SubmitDate are skipped entirely. ph is set only for
+                // unsent rows, and both sending branches below require that as well.
+                if (row["SubmitDate"] == DBNull.Value)
+                {
+                    patientActorID = int.Parse(row["PatientActor_ID"].ToString());
+                    if (patientActorID == opusGlobal.ActiveCustomer.ActorID)
+                    {
+                        ph = (PatientHandler)opusGlobal.ActiveCustomerHandler;
+                    }
+                    else
+                    {
+                        ph = new PatientHandler(patientActorID, false);
+                    }
+                }
+
+                // With no DentalCareContractID yet, the row is sent as a new contract together
+                // with the diagnosis codes collected for it.
+                if (row["SubmitDate"] == DBNull.Value && row["DentalCareContractID"] == DBNull.Value)
+                {
+                    foreach (DataRow diagnosisRow in dsContracts.Tables["SeDentalCareContractDiagnosis"].Select("SeDentalCareContract_ID = " + row["SeDentalCareContractID"].ToString()))
+                    {
+                        diagnosis.Add(diagnosisRow["DiagnosisCode"].ToString());
+                    }
+                    opusGlobal.DentalWebService.TandenSubmitDentalCareContract_V4(row, diagnosis, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                }
+                else if (row["SubmitDate"] == DBNull.Value && row["DentalCareContractID"] != DBNull.Value)
+                {
+                    // An existing contract with a cancellation or a changed end date is sent as a
+                    // modification. Otherwise it is sent as a subscription update.
+                    if (row["CancelContract"] != DBNull.Value || row["ChangedEndDate"] != DBNull.Value)
+                    {
+                        // Each call gets a one-row copy of the set, so the service sees only this
+                        // contract. Rows[0] of Tables[0] is that row only while
+                        // SeDentalCareContract is the first table in the schema.
+                        DataSet dscsi = dsContracts.Clone();
+                        dscsi.Tables["SeDentalCareContract"].ImportRow(row);
+                        opusGlobal.DentalWebService.TandenModifyDentalCareContract_V4(dscsi.Tables[0].Rows[0], ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                    }
+                    else
+                    {
+                        DataSet dscsi = dsContracts.Clone();
+                        dscsi.Tables["SeDentalCareContract"].ImportRow(row);
+                        opusGlobal.DentalWebService.TandenUpdateSubscription_V4(int.Parse(row["Business_ID"].ToString()), pOrgNo, ref dscsi, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                    }
+                }
+                // The diagnosis list is shared across rows and is emptied here. Without this, the
+                // codes of one contract would be sent with the next.
+                diagnosis.Clear();
+            }
+
+            // accept is always Yes here, because any other answer leaves the method before a row
+            // is read.
+            return accept;
+        }
+
+        private DataSet SubmitAndSaveClaimRequests_V4(int businessID, string orgNo, DataSet ds, string tableName, string columnNamePatientActorID,
+                                                      string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
+        {
+            string country;
+            string swedishIDNo;
+            string euCertificationNo;
+            string passportNo;
+            int clinicID;
+            DateTime dateToCompare;
+            DataRow row;
+            country = null;
+            swedishIDNo = null;
+            euCertificationNo = null;
+            passportNo = null;
+            clinicID = 0;
+            dateToCompare = DateTime.Now;
+            row = null;
+
+            // Clone copies tables, relations and constraints but no rows.
+            DataSet returnSet = ds.Clone();
+            DataSet resultSet = new DataSet();
+
+            int i = 0;
+
+            // The table names here differ only in case ("SEClaimMessage", "SeClaimMessage").
+            // Lookup by name ignores case as long as no two tables differ only in case.
+            foreach (DataRow rowToSubmit in ds.Tables["SEClaimMessage"].Rows)
+            {
+                // The claim and its treatments are copied into returnSet before any check, so rows
+                // that are not sent still appear in the result.
+                returnSet.Tables["SEClaimMessage"].ImportRow(rowToSubmit);
+
+                // GetChildRows follows the relation named "SEClaimMessageTreatments", so only this
+                // claim's treatments are copied.
+                foreach (DataRow treatmentsRowToImport in rowToSubmit.GetChildRows("SEClaimMessageTreatments"))
+                {
+                    returnSet.Tables["SEClaimMessageTreatments"].ImportRow(treatmentsRowToImport);
+                }
+
+                // A claim whose PatientActor_ID matches no row in the customer table is kept in
+                // the result but never sent, and it gets no row error. The filter is built by
+                // joining the column name with the raw ID value.
+                DataRow[] customerData = ds.Tables[tableName].Select(columnNamePatientActorID + " = " + rowToSubmit["PatientActor_ID"]);
+
+
+                if (customerData.Length != 0)
+                {
+
+
+                    row = customerData[0];
+
+                    country = row[columnNameCountry].ToString();
+                    swedishIDNo = row[columnNameDisplayedPersonalNo].ToString();
+                    euCertificationNo = row[columnNameEuCertificate].ToString();
+                    passportNo = row[columnNamePassportNo].ToString();
+
+                    clinicID = (int)rowToSubmit["ClinicID"];
+                    dateToCompare = (DateTime)rowToSubmit["CreatedDate"];
+
+                    try
+                    {
+                        // A claim is sent only when CountPreviousClaims reports zero for this
+                        // clinic, personal number and the claim's CreatedDate. Otherwise the row
+                        // gets an error telling the user to send the earlier claims first.
+                        if (SystemGlobal.Instance().DentalWebService.CountPreviousClaims(clinicID, swedishIDNo, dateToCompare, true) == 0)
+                        {
+                            returnSet = SystemGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest_V4(businessID, orgNo, i, returnSet, country, swedishIDNo, euCertificationNo, passportNo);
+                        }
+                        else
+                        {
+                            rowToSubmit.RowError = "Det finns räkningar för denna patient på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan denna rad kan skickas!";
+                        }
+                    }
+                    catch (OpusException error)
+                    {
+                        HandleError(error);
+                        // The error is set on the row of the incoming set, after that row has
+                        // already been imported into returnSet.
+                        rowToSubmit.RowError = error.Message;
+
+                        if (DialogResult.No == UserMessage.ShowQuestion("Vill du fortsätta med listan?"))
+                        {
+                            // Merging before returning keeps the rows handled so far, including
+                            // the one that failed, when the user stops the list.
+                            resultSet.Merge(returnSet);
+                            return resultSet;
+                        }
+                    }
+
+
+
+                }
+                // i counts every source claim row, including rows skipped for missing customer
+                // data or for earlier unsent claims. Each pass imports exactly one claim row into
+                // returnSet, so i points at the row just imported as long as the set returned by
+                // the web service keeps all earlier rows.
+                i++;
+                // The first Merge copies the schema into the empty resultSet. Where the tables
+                // have a primary key, later merges update rows that are already there instead of
+                // adding them again.
+                resultSet.Merge(returnSet);
+            }
+
+            return resultSet;
+        }
+
+        /// <summary>
+        /// Anropar metoden för att göra förhandsbesked enligt TVRgränssnitt V4
+        /// </summary>
+        public Guid TandenPreAssessmentClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate)
+        {
+            if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
+            {
+                PatientHandler patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
+                int patientID = 0;
+                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
+                {
+                    patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
+                }
+                // A pre-assessment is sent only for the active customer. A claim for any other
+                // patient returns Guid.Empty without calling the service.
+                if (patientID != patientHnd.Data.ActorID)
+                {
+                    return Guid.Empty;
+                }
+                return SystemGlobal.Instance().DentalWebService.TandenPreAssessmentClaimRequest_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo);
+            }
+            // Guid.Empty also signals that no patient was selected.
+            return Guid.Empty;
+        }
+
+        /// <summary>
+        /// Kallar på metoden för att validera en begäran gentemot Tandvårdsförsäkringen V5
+        /// </summary>
+        public OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type TandenValidateClaimRequest_V5(string organizationNumber, ref DataSet dsToValidate, FKClaimMode claimMode)
+        {
+            if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
+            {
+                PatientHandler patientHnd = null;
+
+                int patientID = 0;
+                // As in V4, patientID is read only when there is exactly one claim row, and
+                // otherwise stays 0.
+                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
+                {
+                    patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
+                }
+
+                // The active customer's handler is reused for their own claim. Any other patient
+                // gets a new handler.
+                if (patientID == SystemGlobal.Instance().ActiveCustomer.ActorID)
+                {
+                    patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
+                }
+                else
+                {
+                    patientHnd = new PatientHandler(patientID, false);
+                }
+
+                return SystemGlobal.Instance().DentalWebService.TandenValidateClaimRequest_V5(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo, claimMode);
+            }
+
+            // null means no patient is selected. ValidateRequest_V5 reads response.itemresult
+            // directly after this call.
             return null;
 
         }
 
         /// <summary>
-        /// Spara ett validerat svar från TVR för Tandvårdsförsäkringen. V4
+        /// Validerar OCH sparar en Begäran. V4
         /// </summary>
-        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, decimal atbAmount, bool preassessment, decimal stbAmount = 0)
+        public DataSet TandenValidateAndSaveClaimRequest_V4(string organizationNumber, DataSet dsToValidate, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
         {
-            // stbAmount is 0 when callers leave it out.
-            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V4(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount);
-        }
+            OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type response = TandenValidateClaimRequest_V4(organizationNumber, ref dsToValidate, claimMode);
 
-        /// <summary>
-        /// Sparar en Begäran då vi redan har ett svar från FK. V4
-        /// </summary>
-        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType)
-        {
-            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V4(dsToValidate, claimResponseType);
+            // On null nothing is saved and the input set is returned as it came in. stbAmount is
+            // not passed, so its default of 0 applies.
+            if (response != null)
+            {
+                return TandenSaveClaimRequest_V4(dsToValidate, response, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment);
+            }
+            return dsToValidate;
+
         }
 
         /// <summary>
@@ -730,17 +641,17 @@ namespace OPUS.UI.Dental
         }
 
         /// <summary>
-        /// Validerar OCH sparar en Begäran. V4
+        /// Validerar OCH sparar en Begäran. V5
         /// </summary>
-        public DataSet TandenValidateAndSaveClaimRequest_V4(string organizationNumber, DataSet dsToValidate, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
+        public DataSet TandenValidateAndSaveClaimRequest_V5(string organizationNumber, DataSet dsToValidate, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
         {
-            OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type response = TandenValidateClaimRequest_V4(organizationNumber, ref dsToValidate, claimMode);
+            OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type response = TandenValidateClaimRequest_V5(organizationNumber, ref dsToValidate, claimMode);
 
-            // On null nothing is saved and the input set is returned as it came in. stbAmount is
-            // not passed, so its default of 0 applies.
+            // On null nothing is saved and the set is returned unchanged. stbAmount keeps its
+            // default of 0.
             if (response != null)
             {
-                return TandenSaveClaimRequest_V4(dsToValidate, response, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment);
+                return TandenSaveClaimRequest_V5(dsToValidate, response, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment);
             }
             return dsToValidate;
 

@@ -112,5 +112,110 @@ namespace OPUS.UI.Dental
             return Guid.Empty;
         }
 
+
+        /// <summary>
+        /// Spara ett validerat svar från TVR för Tandvårdsförsäkringen. V5
+        /// </summary>
+        public DataSet TandenSaveClaimRequest_V5(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type claimResponseType, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, decimal atbAmount, bool preassessment, decimal stbAmount = 0)
+        {
+            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V5(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount);
+        }
+
+        /// <summary>
+        /// Sparar en Begäran då vi redan har ett svar från FK. V5
+        /// </summary>
+        public DataSet TandenSaveClaimRequest_V5(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type claimResponseType)
+        {
+            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V5(dsToValidate, claimResponseType);
+        }
+
+
+
+
+
+
+
+
+        /// <summary>
+        /// Hämtar ett responsemeddelande för utbetalningsmeddelande. V4.
+        /// </summary>
+        public DataSet GetSeFKResponseMessageByID_V4(int SeFKResponseMessageID)
+        {
+            return SystemGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID_V4(SeFKResponseMessageID);
+        }
+
+        /// <summary>
+        /// Raderar metaddatat som detaljerar utbetalningen. V4
+        /// </summary>
+        public bool DeletePaymentSpecificationByID_V4(int SeFKResponseMessageID)
+        {
+            return SystemGlobal.Instance().DentalWebService.DeletePaymentSpecificationByID_V4(SeFKResponseMessageID);
+        }
+
+        /// <summary>
+        /// Kallar på metoden som uppdaterar Grupp 5 fältet.
+        /// </summary>
+        public bool UpdateClaimIDBySeClaimMessageID_V4(int SeClaimMessageID, string newClaimID)
+        {
+            bool returnBool = true;
+
+            try
+            {
+                // Any exception is shown to the user and turned into false, so it never reaches
+                // the caller.
+                returnBool = SystemGlobal.Instance().DentalWebService.UpdateClaimIDBySeClaimMessageID_V4(SeClaimMessageID, newClaimID);
+            }
+            catch (Exception error)
+            {
+                UserMessage.ShowError(error.Message);
+                returnBool = false;
+            }
+            return returnBool;
+        }
+
+
+
+
+
+
+        public DataSet RegisterPatient_V5(string orgNo, string country, int actorID, string surname, string name, DateTime birthdate, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            DataSet ds = null;
+            // null when the user does not confirm, and then nothing is sent.
+            if (DialogResult.Yes == UserMessage.ShowQuestion(GetTestimonalMessage()))
+            {
+                ds = OPUS.Global.OpusGlobal.Instance().DentalWebService.TandenRegisterPatient_V5(OpusGlobal.Instance().ActiveBusiness.ActorID, orgNo, country, actorID, surname, name, birthdate, displayedPersonalNo, euCertificate, passportNo);
+            }
+            return ds;
+        }
+
+        /// <summary>
+        /// Anropar metoden för att göra förhandsbesked enligt TVRgränssnitt V5
+        /// </summary>
+        public Guid TandenPreAssessmentClaimRequest_V5(string organizationNumber, ref DataSet dsToValidate)
+        {
+            if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
+            {
+                PatientHandler patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
+                int patientID = 0;
+                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
+                {
+                    patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
+                }
+                // Only the active customer's claim is sent. Any other patient returns Guid.Empty.
+                if (patientID != patientHnd.Data.ActorID)
+                {
+                    return Guid.Empty;
+                }
+                return SystemGlobal.Instance().DentalWebService.TandenPreAssessmentClaimRequest_V5(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo);
+            }
+            return Guid.Empty;
+        }
+
+
+
+
+
+
     }
 }

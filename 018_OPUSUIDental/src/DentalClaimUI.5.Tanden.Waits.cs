@@ -1,7 +1,4 @@
-// Moved unchanged out of DentalClaimUI.5.Tanden.cs: members that wait for the FK Tanden V5-V8 schema types
-// (OPUS.DataAccess.Dental.TandenV5..V8, not yet in 022), for 009 DentalWebService members still left out (.Waits.cs pieces),
-// or for types that stand twice in 022 (ValidateClaimResponse3Type in TandenV3 and TandenV4).
-using OPUS.DataAccess.Dental.TandenV8;
+// Members of DentalClaimUI moved unchanged out of DentalClaimUI.5.Tanden.cs: they call FK Tanden members that still wait in 009/019 or names of another version (see the project file).
 using System;
 using System.Data;
 using System.Windows.Forms;
@@ -10,143 +7,16 @@ using OPUS.General;
 using OPUS.Global;
 using OPUS.Main;
 using OPUS.UI.General;
+using OPUS.DataAccess.Dental.TandenV8;
 
 namespace OPUS.UI.Dental
 {
     public partial class UISeTVR2008 : BaseUI
     {
-        public ValidateClaimResponse6Type TandenValidateClaimRequest_V8(string organizationNumber, ref DataSet dsToValidate, FKClaimMode claimMode)
-        {
-            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Patient))
-            {
-                PatientHandler ph = null;
-                int claimActorID = 0;
-                // The patient is read from the claim only when there is exactly one claim row.
-                // Otherwise claimActorID stays 0.
-                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
-                    claimActorID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
-                // The active customer's handler is reused when the claim belongs to that customer.
-                // Any other patient is loaded through a new handler so that its identity fields
-                // are sent.
-                if (claimActorID == _opusGlb.ActiveCustomer.ActorID)
-                    ph = (PatientHandler)_opusGlb.ActiveCustomerHandler;
-                else
-                    ph = new PatientHandler(claimActorID, false);
-
-                return _opusGlb.DentalWebService.TandenValidateClaimRequest_V8(_opusGlb.ActiveBusiness.ActorID, organizationNumber, ref dsToValidate,
-                    ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo, claimMode);
-            }
-            // Null means no patient was selected and nothing was validated.
-            return null;
-        }
-
-        public DataSet TandenSaveClaimRequest_V8(DataSet dsToValidate, ValidateClaimResponse6Type claimResponseType, int employeeLicenseID,
-            int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID,
-            decimal claimAmount, decimal atbAmount, bool preassessment, decimal stbAmount, decimal steAmount)
-        {
-            return _opusGlb.DentalWebService.TandenSaveClaimRequest_V8(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID,
-                recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount, steAmount);
-        }
-
-        public DataSet TandenSaveClaimRequest_V8(DataSet dsToValidate, ValidateClaimResponse6Type claimResponseType)
-        {
-            return _opusGlb.DentalWebService.TandenSaveClaimRequest_V8(dsToValidate, claimResponseType);
-        }
-
         /// <summary>
-        /// Maps the stored codes to service enums. TreatmentPerformed 1–3 and ProviderRole 1–4 are
-        /// mapped. Any other value, including 0, keeps the defaults Kontroll and
-        /// Behörig_tandläkare.
+        /// Same flow as the statistical visit submission above, using the V8 service calls.
         /// </summary>
-        private void SetV8Parameters(DataRow dr, out TreatmentPerformedType treatmentPerformedType, out DentistRoleType dentistRoleType)
-        {
-            treatmentPerformedType = TreatmentPerformedType.Kontroll;
-            dentistRoleType = DentistRoleType.Behörig_tandläkare;
-
-            byte treatmentPerformed = Functions.NotDBNullByte(dr["TreatmentPerformed"]);
-            if (treatmentPerformed == (byte)1)
-                treatmentPerformedType = TreatmentPerformedType.Kontroll;
-            if (treatmentPerformed == (byte)2)
-                treatmentPerformedType = TreatmentPerformedType.Akut_behandling;
-            if (treatmentPerformed == (byte)3)
-                treatmentPerformedType = TreatmentPerformedType.Ej_undersökning_behandling_provtagning;
-
-            byte providerRole = Functions.NotDBNullByte(dr["ProviderRole"]);
-            if (providerRole == (byte)1)
-                dentistRoleType = DentistRoleType.Behörig_tandläkare;
-            if (providerRole == (byte)2)
-                dentistRoleType = DentistRoleType.Specialisttandläkare;
-            if (providerRole == (byte)3)
-                dentistRoleType = DentistRoleType.Legitimerad_tandhygienist;
-            if (providerRole == (byte)4)
-                dentistRoleType = DentistRoleType.Student;
-        }
-
-        /// <summary>
-        /// Returns Guid.Empty without calling the service when no dentist is selected, so callers
-        /// must treat an empty Guid as "not sent".
-        /// </summary>
-        public Guid TandenTestConnectivity_V7(string organizationNo)
-        {
-            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Dentist))
-                return _opusGlb.DentalWebService.TandenTestConnectivity_V7(_opusGlb.ActiveBusiness.ActorID, organizationNo);
-            return Guid.Empty;
-        }
-
-        /// <summary>
-        /// The argument order differs from the service call, where businessID comes first. Keep
-        /// that in mind when adding overloads.
-        /// </summary>
-        public int TandenGetMessage_V7(string organizationNo, string clinicID, int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetMessage_V7(businessID, organizationNo, clinicID);
-        }
-
-        public int TandenGetMessage_V7(string organizationNo, string clinicID, int businessID, Guid requestID)
-        {
-            return _opusGlb.DentalWebService.TandenGetMessage_V7(businessID, organizationNo, clinicID, requestID);
-        }
-
-        public FKResponseResultType TandenGetMessage_V7(string organizationNo, string clinicID, int businessID, Guid requestID, bool saveToDB)
-        {
-            return _opusGlb.DentalWebService.TandenGetMessage_V7(businessID, organizationNo, clinicID, requestID, saveToDB);
-        }
-
-        public DataSet TandenGetSubmitClaimResponse_V7(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetSubmitClaimResponse_V7(businessID);
-        }
-
-        public DataSet TandenGetPreAssessmentClaimResponse_V7(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetPreAssessmentClaimResponse_V7(businessID);
-        }
-
-        public DataSet TandenGetTestRoundTripResponse_V7(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetTestRoundTripResponse_V7(businessID);
-        }
-
-        public DataSet TandenGetSubscriptionDentalcareResponse_V7(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetSubscriptionDentalcareResponse_V7(businessID);
-        }
-
-        public DataSet TandenGetErrorResponse_V7(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetErrorResponse_V7(businessID);
-        }
-
-        public DataSet TandenGetPaymentSpecificationResponse_V7(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetPaymentSpecificationResponse_V7(businessID);
-        }
-
-        /// <summary>
-        /// Sends each selected statistical visit one by one. An empty view returns before the
-        /// status form is shown.
-        /// </summary>
-        internal void SubmitStatisticalVisits_V7(DataView dataView)
+        internal void SubmitStatisticalVisits_V8(DataView dataView)
         {
             if (dataView.Count < 1) return;
             var fc = new frmSynchronousStatusInfo(1);
@@ -155,14 +25,10 @@ namespace OPUS.UI.Dental
             {
                 foreach (DataRowView dr in dataView)
                 {
-                    // The visit is reloaded by its ID rather than taken from the view. A visit
-                    // whose reload has no rows is skipped without an error.
-                    var ds = GetStatisticalVisitsToSubmit_V7(int.Parse(dr["SeStatisticalVisitID"].ToString()));
+                    var ds = GetStatisticalVisitsToSubmit_V8(int.Parse(dr["SeStatisticalVisitID"].ToString()));
                     if (ds.Tables[0].Rows.Count > 0)
-                        _opusGlb.DentalWebService.TandenStatisticalVisitRequest_V7(dr, ds);
+                        _opusGlb.DentalWebService.TandenStatisticalVisitRequest_V8(dr, ds);
                 }
-                // The status form is closed on both the success and the failure path, so a failing
-                // request never leaves it open.
                 fc.Close();
             }
             catch (Exception ex)
@@ -170,6 +36,21 @@ namespace OPUS.UI.Dental
                 fc.Close();
                 throw ex;
             }
+        }
+
+        public DataSet ProcessDentalCareContractResponses_V8(int businessID, string clinicID)
+        {
+            return _opusGlb.DentalWebService.ProcessDentalCareContractResponses_V8(businessID, clinicID);
+        }
+
+        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID, Guid requestID)
+        {
+            return _opusGlb.DentalWebService.ProcessClaimResponses_V8(businessID, clinicID, requestID);
+        }
+
+        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID)
+        {
+            return _opusGlb.DentalWebService.ProcessClaimResponses_V8(businessID, clinicID);
         }
 
         /// <summary>
@@ -280,51 +161,103 @@ namespace OPUS.UI.Dental
         }
 
         /// <summary>
-        /// Returns null when no patient is selected. The active customer is cast to Patient, so it
-        /// must be one.
+        /// Sends each selected statistical visit one by one. An empty view returns before the
+        /// status form is shown.
         /// </summary>
-        public DataSet TandenCheckPatient_V8()
+        internal void SubmitStatisticalVisits_V7(DataView dataView)
         {
-            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Patient))
+            if (dataView.Count < 1) return;
+            var fc = new frmSynchronousStatusInfo(1);
+            fc.Show();
+            try
             {
-                Patient tmpPatient = (Patient)_opusGlb.ActiveCustomer;
-                return _opusGlb.DentalWebService.TandenCheckPatient_V8(_opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveBusiness.ClinicNo,
-                    _opusGlb.ActiveBusiness.OrgNo, _opusGlb.ActiveCustomer.ActorID, _opusGlb.ActiveCustomer.DisplayedPersonalNo,
-                    tmpPatient.CountryCode, tmpPatient.EUCertificateNo, tmpPatient.PassportNo, false);
+                foreach (DataRowView dr in dataView)
+                {
+                    // The visit is reloaded by its ID rather than taken from the view. A visit
+                    // whose reload has no rows is skipped without an error.
+                    var ds = GetStatisticalVisitsToSubmit_V7(int.Parse(dr["SeStatisticalVisitID"].ToString()));
+                    if (ds.Tables[0].Rows.Count > 0)
+                        _opusGlb.DentalWebService.TandenStatisticalVisitRequest_V7(dr, ds);
+                }
+                // The status form is closed on both the success and the failure path, so a failing
+                // request never leaves it open.
+                fc.Close();
             }
-            return null;
+            catch (Exception ex)
+            {
+                fc.Close();
+                throw ex;
+            }
+        }
+
+        public DataSet TandenGetSubmitClaimResponse_V7(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetSubmitClaimResponse_V7(businessID);
         }
 
         /// <summary>
-        /// Registers the patient only after the user answers Yes to the confirmation text. Any
-        /// other answer returns null without calling the service.
+        /// Maps the stored codes to service enums. TreatmentPerformed 1–3 and ProviderRole 1–4 are
+        /// mapped. Any other value, including 0, keeps the defaults Kontroll and
+        /// Behörig_tandläkare.
         /// </summary>
-        public DataSet RegisterPatient_V8(string orgNo, string country, int actorID, string surname, string name, DateTime birthdate, string displayedPersonalNo, string euCertificate, string passportNo)
+        private void SetV8Parameters(DataRow dr, out TreatmentPerformedType treatmentPerformedType, out DentistRoleType dentistRoleType)
         {
-            DataSet dsResp = null;
-            if (DialogResult.Yes == UserMessage.ShowQuestion(GetTestimonalMessage()))
-            {
-                dsResp = _opusGlb.DentalWebService.TandenRegisterPatient_V8(_opusGlb.ActiveBusiness.ActorID, orgNo, country, actorID, surname, name, birthdate, displayedPersonalNo, euCertificate, passportNo);
-            }
-            return dsResp;
+            treatmentPerformedType = TreatmentPerformedType.Kontroll;
+            dentistRoleType = DentistRoleType.Behörig_tandläkare;
+
+            byte treatmentPerformed = Functions.NotDBNullByte(dr["TreatmentPerformed"]);
+            if (treatmentPerformed == (byte)1)
+                treatmentPerformedType = TreatmentPerformedType.Kontroll;
+            if (treatmentPerformed == (byte)2)
+                treatmentPerformedType = TreatmentPerformedType.Akut_behandling;
+            if (treatmentPerformed == (byte)3)
+                treatmentPerformedType = TreatmentPerformedType.Ej_undersökning_behandling_provtagning;
+
+            byte providerRole = Functions.NotDBNullByte(dr["ProviderRole"]);
+            if (providerRole == (byte)1)
+                dentistRoleType = DentistRoleType.Behörig_tandläkare;
+            if (providerRole == (byte)2)
+                dentistRoleType = DentistRoleType.Specialisttandläkare;
+            if (providerRole == (byte)3)
+                dentistRoleType = DentistRoleType.Legitimerad_tandhygienist;
+            if (providerRole == (byte)4)
+                dentistRoleType = DentistRoleType.Student;
         }
 
-        public Guid TandenPreAssessmentClaimRequest_V8(string organizationNumber, ref DataSet dsToValidate)
+        /// <summary>
+        /// Submits a single claim after confirmation. Rows[0] is read unconditionally, so the
+        /// dataset must hold at least one claim row.
+        /// </summary>
+        public DialogResult TandenSubmitAndSaveClaimRequest_V8(string organizationNumber, ref System.Data.DataSet dsToValidate)
         {
-            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Patient))
+            DialogResult dr = UserMessage.ShowQuestion(GetTestimonalMessage());
+            if (DialogResult.Yes == dr)
             {
-                PatientHandler ph = (PatientHandler)_opusGlb.ActiveCustomerHandler;
+                PatientHandler ph = null;
                 int claimActorID = 0;
                 if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
                     claimActorID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
-                // A pre-assessment is only sent for the active patient. A claim for another
-                // patient, or a dataset without exactly one claim row, returns Guid.Empty.
-                if (claimActorID != ph.Data.ActorID) return Guid.Empty;
 
-                return _opusGlb.DentalWebService.TandenPreAssessmentClaimRequest_V8(_opusGlb.ActiveBusiness.ActorID, organizationNumber, ref dsToValidate,
-                    ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                DataRow dataRowClaim = dsToValidate.Tables["SeClaimMessage"].Rows[0];
+                TreatmentPerformedType treatmentPerformedType;
+                DentistRoleType dentistRoleType;
+                SetV8Parameters(dataRowClaim, out treatmentPerformedType, out dentistRoleType);
+
+                if (claimActorID == _opusGlb.ActiveCustomer.ActorID)
+                    ph = (PatientHandler)_opusGlb.ActiveCustomerHandler;
+                else
+                    ph = new PatientHandler(claimActorID, false);
+
+                dsToValidate = _opusGlb.DentalWebService.TandenSubmitAndSaveClaimRequest_V8(_opusGlb.ActiveBusiness.ActorID, organizationNumber, 0, dsToValidate, ph.Data.CountryCode,
+                    ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo, treatmentPerformedType, dentistRoleType);
             }
-            return Guid.Empty;
+            else
+            {
+                // Declining does not discard the claim. The warning tells the user it stays saved
+                // but is not sent.
+                UserMessage.ShowWarning("\n\n\n\n\n\nObservera att begäran nu är sparad men är INTE skickad till FK!\n\n\n\n\n\n\n\n\n\n");
+            }
+            return dr;
         }
 
         /// <summary>
@@ -409,247 +342,6 @@ namespace OPUS.UI.Dental
             }
 
             return result;
-        }
-
-        /// <summary>
-        /// Sends every unsent contract in the dataset. Returns the user's answer, so anything other
-        /// than Yes means nothing was sent.
-        /// </summary>
-        public DialogResult TandenSubmitDentalCareContracts_V8(DataSet dsContracts)
-        {
-            DialogResult dr = UserMessage.ShowQuestion(GetTestimonalMessage());
-            if (dr != DialogResult.Yes)
-                return dr;
-            PatientHandler ph = null;
-            DataRow dataRowContract = null;
-            System.Collections.Generic.List<string> codes = new System.Collections.Generic.List<string>();
-            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
-            // int.Parse throws if the active clinic number is not numeric.
-            int clinicID_CurrentUser = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
-            int clinicID_DataRow = 0;
-            int patientActorID = 0;
-            for (int i = 0; i < dsContracts.Tables["SeDentalCareContract"].Rows.Count; i++)
-            {
-                dataRowContract = dsContracts.Tables["SeDentalCareContract"].Rows[i];
-                string dataRowCompany = Functions.NotDBNullString(dataRowContract["OrganizationNumber"]);
-                clinicID_DataRow = Functions.NotDBNullInt(dataRowContract["ClinicID"]);
-
-                // Dashes are ignored when comparing organisation numbers. The first contract from
-                // another organisation or clinic aborts the loop by throwing, but contracts
-                // earlier in the list have already been sent by then.
-                if (dataRowCompany.Replace("-", "") != orgNo.Replace("-", "") || clinicID_DataRow != clinicID_CurrentUser)
-                {
-                    throw new OpusException("Aktiv klinik försöker skicka en annan kliniks abonnemang till Försäkringskassan");
-                }
-
-                // The patient is resolved only for unsent rows, which are the only rows the
-                // branches below act on. Rows with a SubmitDate are skipped.
-                if (dataRowContract["SubmitDate"] == DBNull.Value)
-                {
-                    patientActorID = int.Parse(dataRowContract["PatientActor_ID"].ToString());
-                    if (patientActorID == _opusGlb.ActiveCustomer.ActorID)
-                        ph = (PatientHandler)_opusGlb.ActiveCustomerHandler;
-                    else
-                        ph = new PatientHandler(patientActorID, false);
-                }
-
-                // A contract with no DentalCareContractID is new and is sent together with its
-                // diagnosis codes.
-                if (dataRowContract["SubmitDate"] == DBNull.Value && dataRowContract["DentalCareContractID"] == DBNull.Value)
-                {
-                    foreach (DataRow dr1 in dsContracts.Tables["SeDentalCareContractDiagnosis"].Select("SeDentalCareContract_ID = " + dataRowContract["SeDentalCareContractID"].ToString()))
-                    {
-                        codes.Add(dr1["DiagnosisCode"].ToString());
-                    }
-                    _opusGlb.DentalWebService.TandenSubmitDentalCareContract_V8(dataRowContract, codes, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
-                }
-                else if (dataRowContract["SubmitDate"] == DBNull.Value && dataRowContract["DentalCareContractID"] != DBNull.Value)
-                {
-                    // A contract that already exists is modified when it is cancelled or its end
-                    // date changed. Otherwise it goes through the subscription update.
-                    if (dataRowContract["CancelContract"] != DBNull.Value || dataRowContract["ChangedEndDate"] != DBNull.Value)
-                    {
-                        // The row is imported into an empty clone so the service gets a dataset or
-                        // row containing only this contract.
-                        DataSet dsTemp = dsContracts.Clone();
-                        dsTemp.Tables["SeDentalCareContract"].ImportRow(dataRowContract);
-                        _opusGlb.DentalWebService.TandenModifyDentalCareContract_V8(dsTemp.Tables[0].Rows[0], ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
-                    }
-                    else
-                    {
-                        DataSet dsTemp = dsContracts.Clone();
-                        dsTemp.Tables["SeDentalCareContract"].ImportRow(dataRowContract);
-                        _opusGlb.DentalWebService.TandenUpdateSubscription_V8(int.Parse(dataRowContract["Business_ID"].ToString()), orgNo, ref dsTemp, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
-                    }
-                }
-                // The code list is reused across rows, so it must be cleared here or the next new
-                // contract would carry these diagnosis codes.
-                codes.Clear();
-            }
-            return dr;
-        }
-
-        /// <summary>
-        /// Submits a single claim after confirmation. Rows[0] is read unconditionally, so the
-        /// dataset must hold at least one claim row.
-        /// </summary>
-        public DialogResult TandenSubmitAndSaveClaimRequest_V8(string organizationNumber, ref System.Data.DataSet dsToValidate)
-        {
-            DialogResult dr = UserMessage.ShowQuestion(GetTestimonalMessage());
-            if (DialogResult.Yes == dr)
-            {
-                PatientHandler ph = null;
-                int claimActorID = 0;
-                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
-                    claimActorID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
-
-                DataRow dataRowClaim = dsToValidate.Tables["SeClaimMessage"].Rows[0];
-                TreatmentPerformedType treatmentPerformedType;
-                DentistRoleType dentistRoleType;
-                SetV8Parameters(dataRowClaim, out treatmentPerformedType, out dentistRoleType);
-
-                if (claimActorID == _opusGlb.ActiveCustomer.ActorID)
-                    ph = (PatientHandler)_opusGlb.ActiveCustomerHandler;
-                else
-                    ph = new PatientHandler(claimActorID, false);
-
-                dsToValidate = _opusGlb.DentalWebService.TandenSubmitAndSaveClaimRequest_V8(_opusGlb.ActiveBusiness.ActorID, organizationNumber, 0, dsToValidate, ph.Data.CountryCode,
-                    ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo, treatmentPerformedType, dentistRoleType);
-            }
-            else
-            {
-                // Declining does not discard the claim. The warning tells the user it stays saved
-                // but is not sent.
-                UserMessage.ShowWarning("\n\n\n\n\n\nObservera att begäran nu är sparad men är INTE skickad till FK!\n\n\n\n\n\n\n\n\n\n");
-            }
-            return dr;
-        }
-
-        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID)
-        {
-            return _opusGlb.DentalWebService.ProcessClaimResponses_V8(businessID, clinicID);
-        }
-
-        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID, Guid requestID)
-        {
-            return _opusGlb.DentalWebService.ProcessClaimResponses_V8(businessID, clinicID, requestID);
-        }
-
-        public DataSet ProcessDentalCareContractResponses_V8(int businessID, string clinicID)
-        {
-            return _opusGlb.DentalWebService.ProcessDentalCareContractResponses_V8(businessID, clinicID);
-        }
-
-        public DataSet GetSeFKResponseMessageByID_V8(int SeFKResponseMessageID)
-        {
-            return _opusGlb.DentalWebService.GetSeFKResponseMessageByID_V8(SeFKResponseMessageID);
-        }
-
-        public bool DeletePaymentSpecificationByID_V8(int SeFKResponseMessageID)
-        {
-            return _opusGlb.DentalWebService.DeletePaymentSpecificationByID_V8(SeFKResponseMessageID);
-        }
-
-        /// <summary>
-        /// Errors are shown to the user and reported as false instead of being thrown.
-        /// </summary>
-        public bool UpdateClaimIDBySeClaimMessageID_V8(int SeClaimMessageID, string newClaimID)
-        {
-            try
-            {
-                return _opusGlb.DentalWebService.UpdateClaimIDBySeClaimMessageID_V8(SeClaimMessageID, newClaimID);
-            }
-            catch (Exception ex)
-            {
-                UserMessage.ShowError(ex.Message);
-                return false;
-            }
-        }
-
-        public Guid TandenTestRoundTrip_V8(string organizationNo, string clinicID, string dentistID)
-        {
-            // This only requires an active business, not a selected dentist as the connectivity
-            // test does. Returns Guid.Empty when there is no business.
-            if (_opusGlb.ActiveBusiness.ActorID > 0)
-                return _opusGlb.DentalWebService.TandenTestRoundTrip_V8(_opusGlb.ActiveBusiness.ActorID, organizationNo, clinicID, dentistID);
-            return Guid.Empty;
-        }
-
-        public Guid TandenTestConnectivity_V8(string organizationNo)
-        {
-            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Dentist))
-                return _opusGlb.DentalWebService.TandenTestConnectivity_V8(_opusGlb.ActiveBusiness.ActorID, organizationNo);
-            return Guid.Empty;
-        }
-
-        public int TandenGetMessage_V8(string organizationNo, string clinicID, int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetMessage_V8(businessID, organizationNo, clinicID);
-        }
-
-        public int TandenGetMessage_V8(string organizationNo, string clinicID, int businessID, Guid requestID)
-        {
-            return _opusGlb.DentalWebService.TandenGetMessage_V8(businessID, organizationNo, clinicID, requestID);
-        }
-
-        public FKResponseResultType TandenGetMessage_V8(string organizationNo, string clinicID, int businessID, Guid requestID, bool saveToDB)
-        {
-            return _opusGlb.DentalWebService.TandenGetMessage_V8(businessID, organizationNo, clinicID, requestID, saveToDB);
-        }
-
-        public DataSet TandenGetSubmitClaimResponse_V8(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetSubmitClaimResponse_V8(businessID);
-        }
-
-        public DataSet TandenGetPreAssessmentClaimResponse_V8(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetPreAssessmentClaimResponse_V8(businessID);
-        }
-
-        public DataSet TandenGetTestRoundTripResponse_V8(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetTestRoundTripResponse_V8(businessID);
-        }
-
-        public DataSet TandenGetSubscriptionDentalcareResponse_V8(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetSubscriptionDentalcareResponse_V8(businessID);
-        }
-
-        public DataSet TandenGetErrorResponse_V8(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetErrorResponse_V8(businessID);
-        }
-
-        public DataSet TandenGetPaymentSpecificationResponse_V8(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetPaymentSpecificationResponse_V8(businessID);
-        }
-
-        /// <summary>
-        /// Same flow as the statistical visit submission above, using the V8 service calls.
-        /// </summary>
-        internal void SubmitStatisticalVisits_V8(DataView dataView)
-        {
-            if (dataView.Count < 1) return;
-            var fc = new frmSynchronousStatusInfo(1);
-            fc.Show();
-            try
-            {
-                foreach (DataRowView dr in dataView)
-                {
-                    var ds = GetStatisticalVisitsToSubmit_V8(int.Parse(dr["SeStatisticalVisitID"].ToString()));
-                    if (ds.Tables[0].Rows.Count > 0)
-                        _opusGlb.DentalWebService.TandenStatisticalVisitRequest_V8(dr, ds);
-                }
-                fc.Close();
-            }
-            catch (Exception ex)
-            {
-                fc.Close();
-                throw ex;
-            }
         }
 
         /// <summary>

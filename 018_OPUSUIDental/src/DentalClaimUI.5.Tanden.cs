@@ -9,6 +9,7 @@ using OPUS.General;
 using OPUS.Global;
 using OPUS.Main;
 using OPUS.UI.General;
+using OPUS.DataAccess.Dental.TandenV8;
 
 namespace OPUS.UI.Dental
 {
@@ -44,6 +45,322 @@ namespace OPUS.UI.Dental
         {
             return _opusGlb.DentalWebService.GetStatisticalVisits_V7(clinicID);
         }
+
+        public ValidateClaimResponse6Type TandenValidateClaimRequest_V8(string organizationNumber, ref DataSet dsToValidate, FKClaimMode claimMode)
+        {
+            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Patient))
+            {
+                PatientHandler ph = null;
+                int claimActorID = 0;
+                // The patient is read from the claim only when there is exactly one claim row.
+                // Otherwise claimActorID stays 0.
+                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
+                    claimActorID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
+                // The active customer's handler is reused when the claim belongs to that customer.
+                // Any other patient is loaded through a new handler so that its identity fields
+                // are sent.
+                if (claimActorID == _opusGlb.ActiveCustomer.ActorID)
+                    ph = (PatientHandler)_opusGlb.ActiveCustomerHandler;
+                else
+                    ph = new PatientHandler(claimActorID, false);
+
+                return _opusGlb.DentalWebService.TandenValidateClaimRequest_V8(_opusGlb.ActiveBusiness.ActorID, organizationNumber, ref dsToValidate,
+                    ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo, claimMode);
+            }
+            // Null means no patient was selected and nothing was validated.
+            return null;
+        }
+
+        public DataSet TandenSaveClaimRequest_V8(DataSet dsToValidate, ValidateClaimResponse6Type claimResponseType, int employeeLicenseID,
+            int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID,
+            decimal claimAmount, decimal atbAmount, bool preassessment, decimal stbAmount, decimal steAmount)
+        {
+            return _opusGlb.DentalWebService.TandenSaveClaimRequest_V8(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID,
+                recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount, steAmount);
+        }
+
+        public DataSet TandenSaveClaimRequest_V8(DataSet dsToValidate, ValidateClaimResponse6Type claimResponseType)
+        {
+            return _opusGlb.DentalWebService.TandenSaveClaimRequest_V8(dsToValidate, claimResponseType);
+        }
+
+
+        /// <summary>
+        /// Returns Guid.Empty without calling the service when no dentist is selected, so callers
+        /// must treat an empty Guid as "not sent".
+        /// </summary>
+        public Guid TandenTestConnectivity_V7(string organizationNo)
+        {
+            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Dentist))
+                return _opusGlb.DentalWebService.TandenTestConnectivity_V7(_opusGlb.ActiveBusiness.ActorID, organizationNo);
+            return Guid.Empty;
+        }
+
+        /// <summary>
+        /// The argument order differs from the service call, where businessID comes first. Keep
+        /// that in mind when adding overloads.
+        /// </summary>
+        public int TandenGetMessage_V7(string organizationNo, string clinicID, int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetMessage_V7(businessID, organizationNo, clinicID);
+        }
+
+        public int TandenGetMessage_V7(string organizationNo, string clinicID, int businessID, Guid requestID)
+        {
+            return _opusGlb.DentalWebService.TandenGetMessage_V7(businessID, organizationNo, clinicID, requestID);
+        }
+
+        public FKResponseResultType TandenGetMessage_V7(string organizationNo, string clinicID, int businessID, Guid requestID, bool saveToDB)
+        {
+            return _opusGlb.DentalWebService.TandenGetMessage_V7(businessID, organizationNo, clinicID, requestID, saveToDB);
+        }
+
+
+        public DataSet TandenGetPreAssessmentClaimResponse_V7(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetPreAssessmentClaimResponse_V7(businessID);
+        }
+
+        public DataSet TandenGetTestRoundTripResponse_V7(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetTestRoundTripResponse_V7(businessID);
+        }
+
+        public DataSet TandenGetSubscriptionDentalcareResponse_V7(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetSubscriptionDentalcareResponse_V7(businessID);
+        }
+
+        public DataSet TandenGetErrorResponse_V7(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetErrorResponse_V7(businessID);
+        }
+
+        public DataSet TandenGetPaymentSpecificationResponse_V7(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetPaymentSpecificationResponse_V7(businessID);
+        }
+
+
+
+        /// <summary>
+        /// Returns null when no patient is selected. The active customer is cast to Patient, so it
+        /// must be one.
+        /// </summary>
+        public DataSet TandenCheckPatient_V8()
+        {
+            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Patient))
+            {
+                Patient tmpPatient = (Patient)_opusGlb.ActiveCustomer;
+                return _opusGlb.DentalWebService.TandenCheckPatient_V8(_opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveBusiness.ClinicNo,
+                    _opusGlb.ActiveBusiness.OrgNo, _opusGlb.ActiveCustomer.ActorID, _opusGlb.ActiveCustomer.DisplayedPersonalNo,
+                    tmpPatient.CountryCode, tmpPatient.EUCertificateNo, tmpPatient.PassportNo, false);
+            }
+            return null;
+        }
+
+        /// <summary>
+        /// Registers the patient only after the user answers Yes to the confirmation text. Any
+        /// other answer returns null without calling the service.
+        /// </summary>
+        public DataSet RegisterPatient_V8(string orgNo, string country, int actorID, string surname, string name, DateTime birthdate, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            DataSet dsResp = null;
+            if (DialogResult.Yes == UserMessage.ShowQuestion(GetTestimonalMessage()))
+            {
+                dsResp = _opusGlb.DentalWebService.TandenRegisterPatient_V8(_opusGlb.ActiveBusiness.ActorID, orgNo, country, actorID, surname, name, birthdate, displayedPersonalNo, euCertificate, passportNo);
+            }
+            return dsResp;
+        }
+
+        public Guid TandenPreAssessmentClaimRequest_V8(string organizationNumber, ref DataSet dsToValidate)
+        {
+            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Patient))
+            {
+                PatientHandler ph = (PatientHandler)_opusGlb.ActiveCustomerHandler;
+                int claimActorID = 0;
+                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
+                    claimActorID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
+                // A pre-assessment is only sent for the active patient. A claim for another
+                // patient, or a dataset without exactly one claim row, returns Guid.Empty.
+                if (claimActorID != ph.Data.ActorID) return Guid.Empty;
+
+                return _opusGlb.DentalWebService.TandenPreAssessmentClaimRequest_V8(_opusGlb.ActiveBusiness.ActorID, organizationNumber, ref dsToValidate,
+                    ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+            }
+            return Guid.Empty;
+        }
+
+
+        /// <summary>
+        /// Sends every unsent contract in the dataset. Returns the user's answer, so anything other
+        /// than Yes means nothing was sent.
+        /// </summary>
+        public DialogResult TandenSubmitDentalCareContracts_V8(DataSet dsContracts)
+        {
+            DialogResult dr = UserMessage.ShowQuestion(GetTestimonalMessage());
+            if (dr != DialogResult.Yes)
+                return dr;
+            PatientHandler ph = null;
+            DataRow dataRowContract = null;
+            System.Collections.Generic.List<string> codes = new System.Collections.Generic.List<string>();
+            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+            // int.Parse throws if the active clinic number is not numeric.
+            int clinicID_CurrentUser = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+            int clinicID_DataRow = 0;
+            int patientActorID = 0;
+            for (int i = 0; i < dsContracts.Tables["SeDentalCareContract"].Rows.Count; i++)
+            {
+                dataRowContract = dsContracts.Tables["SeDentalCareContract"].Rows[i];
+                string dataRowCompany = Functions.NotDBNullString(dataRowContract["OrganizationNumber"]);
+                clinicID_DataRow = Functions.NotDBNullInt(dataRowContract["ClinicID"]);
+
+                // Dashes are ignored when comparing organisation numbers. The first contract from
+                // another organisation or clinic aborts the loop by throwing, but contracts
+                // earlier in the list have already been sent by then.
+                if (dataRowCompany.Replace("-", "") != orgNo.Replace("-", "") || clinicID_DataRow != clinicID_CurrentUser)
+                {
+                    throw new OpusException("Aktiv klinik försöker skicka en annan kliniks abonnemang till Försäkringskassan");
+                }
+
+                // The patient is resolved only for unsent rows, which are the only rows the
+                // branches below act on. Rows with a SubmitDate are skipped.
+                if (dataRowContract["SubmitDate"] == DBNull.Value)
+                {
+                    patientActorID = int.Parse(dataRowContract["PatientActor_ID"].ToString());
+                    if (patientActorID == _opusGlb.ActiveCustomer.ActorID)
+                        ph = (PatientHandler)_opusGlb.ActiveCustomerHandler;
+                    else
+                        ph = new PatientHandler(patientActorID, false);
+                }
+
+                // A contract with no DentalCareContractID is new and is sent together with its
+                // diagnosis codes.
+                if (dataRowContract["SubmitDate"] == DBNull.Value && dataRowContract["DentalCareContractID"] == DBNull.Value)
+                {
+                    foreach (DataRow dr1 in dsContracts.Tables["SeDentalCareContractDiagnosis"].Select("SeDentalCareContract_ID = " + dataRowContract["SeDentalCareContractID"].ToString()))
+                    {
+                        codes.Add(dr1["DiagnosisCode"].ToString());
+                    }
+                    _opusGlb.DentalWebService.TandenSubmitDentalCareContract_V8(dataRowContract, codes, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                }
+                else if (dataRowContract["SubmitDate"] == DBNull.Value && dataRowContract["DentalCareContractID"] != DBNull.Value)
+                {
+                    // A contract that already exists is modified when it is cancelled or its end
+                    // date changed. Otherwise it goes through the subscription update.
+                    if (dataRowContract["CancelContract"] != DBNull.Value || dataRowContract["ChangedEndDate"] != DBNull.Value)
+                    {
+                        // The row is imported into an empty clone so the service gets a dataset or
+                        // row containing only this contract.
+                        DataSet dsTemp = dsContracts.Clone();
+                        dsTemp.Tables["SeDentalCareContract"].ImportRow(dataRowContract);
+                        _opusGlb.DentalWebService.TandenModifyDentalCareContract_V8(dsTemp.Tables[0].Rows[0], ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                    }
+                    else
+                    {
+                        DataSet dsTemp = dsContracts.Clone();
+                        dsTemp.Tables["SeDentalCareContract"].ImportRow(dataRowContract);
+                        _opusGlb.DentalWebService.TandenUpdateSubscription_V8(int.Parse(dataRowContract["Business_ID"].ToString()), orgNo, ref dsTemp, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                    }
+                }
+                // The code list is reused across rows, so it must be cleared here or the next new
+                // contract would carry these diagnosis codes.
+                codes.Clear();
+            }
+            return dr;
+        }
+
+
+
+
+
+        public DataSet GetSeFKResponseMessageByID_V8(int SeFKResponseMessageID)
+        {
+            return _opusGlb.DentalWebService.GetSeFKResponseMessageByID_V8(SeFKResponseMessageID);
+        }
+
+        public bool DeletePaymentSpecificationByID_V8(int SeFKResponseMessageID)
+        {
+            return _opusGlb.DentalWebService.DeletePaymentSpecificationByID_V8(SeFKResponseMessageID);
+        }
+
+        /// <summary>
+        /// Errors are shown to the user and reported as false instead of being thrown.
+        /// </summary>
+        public bool UpdateClaimIDBySeClaimMessageID_V8(int SeClaimMessageID, string newClaimID)
+        {
+            try
+            {
+                return _opusGlb.DentalWebService.UpdateClaimIDBySeClaimMessageID_V8(SeClaimMessageID, newClaimID);
+            }
+            catch (Exception ex)
+            {
+                UserMessage.ShowError(ex.Message);
+                return false;
+            }
+        }
+
+        public Guid TandenTestRoundTrip_V8(string organizationNo, string clinicID, string dentistID)
+        {
+            // This only requires an active business, not a selected dentist as the connectivity
+            // test does. Returns Guid.Empty when there is no business.
+            if (_opusGlb.ActiveBusiness.ActorID > 0)
+                return _opusGlb.DentalWebService.TandenTestRoundTrip_V8(_opusGlb.ActiveBusiness.ActorID, organizationNo, clinicID, dentistID);
+            return Guid.Empty;
+        }
+
+        public Guid TandenTestConnectivity_V8(string organizationNo)
+        {
+            if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Dentist))
+                return _opusGlb.DentalWebService.TandenTestConnectivity_V8(_opusGlb.ActiveBusiness.ActorID, organizationNo);
+            return Guid.Empty;
+        }
+
+        public int TandenGetMessage_V8(string organizationNo, string clinicID, int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetMessage_V8(businessID, organizationNo, clinicID);
+        }
+
+        public int TandenGetMessage_V8(string organizationNo, string clinicID, int businessID, Guid requestID)
+        {
+            return _opusGlb.DentalWebService.TandenGetMessage_V8(businessID, organizationNo, clinicID, requestID);
+        }
+
+        public FKResponseResultType TandenGetMessage_V8(string organizationNo, string clinicID, int businessID, Guid requestID, bool saveToDB)
+        {
+            return _opusGlb.DentalWebService.TandenGetMessage_V8(businessID, organizationNo, clinicID, requestID, saveToDB);
+        }
+
+        public DataSet TandenGetSubmitClaimResponse_V8(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetSubmitClaimResponse_V8(businessID);
+        }
+
+        public DataSet TandenGetPreAssessmentClaimResponse_V8(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetPreAssessmentClaimResponse_V8(businessID);
+        }
+
+        public DataSet TandenGetTestRoundTripResponse_V8(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetTestRoundTripResponse_V8(businessID);
+        }
+
+        public DataSet TandenGetSubscriptionDentalcareResponse_V8(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetSubscriptionDentalcareResponse_V8(businessID);
+        }
+
+        public DataSet TandenGetErrorResponse_V8(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetErrorResponse_V8(businessID);
+        }
+
+        public DataSet TandenGetPaymentSpecificationResponse_V8(int businessID)
+        {
+            return _opusGlb.DentalWebService.TandenGetPaymentSpecificationResponse_V8(businessID);
+        }
+
 
     }
 }

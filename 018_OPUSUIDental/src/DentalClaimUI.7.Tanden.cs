@@ -251,5 +251,137 @@ namespace OPUS.UI.Dental
             return null;
         }
 
+
+
+
+
+
+
+        /// <summary>
+        /// Submit and save list of claims and do separat validation on each
+        /// </summary>
+        /// <param name="ds"></param>
+        /// <returns>DataSet con resultado de la interaccion con FK</returns>
+        private DataSet SubmitAndSaveClaimRequests_V3(int businessID, string orgNo, DataSet ds, string tableName, string columnNamePatientActorID, string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
+        {
+            string country;
+            string personalNo;
+            string EUCertificateNo;
+            string passportNo;
+            int clinicID;
+            DateTime createdDate;
+            DataRow[] personData;
+            // Clone copies only the schema and relations. Rows are imported into dsToValidate one
+            // claim at a time and nothing here removes them, so claims imported earlier stay in it
+            // on later passes.
+            DataSet dsToValidate = ds.Clone();
+            DataSet final = new DataSet();
+            int i = 0;
+            foreach (DataRow row in ds.Tables["SEClaimMessage"].Rows)
+            {
+                dsToValidate.Tables["SEClaimMessage"].ImportRow(row);
+                DataRow[] rows = row.GetChildRows("SEClaimMessageTreatments");
+                foreach (DataRow rowTreatments in rows)
+                {
+                    dsToValidate.Tables["SEClaimMessageTreatments"].ImportRow(rowTreatments);
+                }
+
+                // The filter is built from the raw PatientActor_ID value. tableName must be a
+                // table in ds, and columnNamePatientActorID must be a column that can be compared
+                // with it.
+                personData = ds.Tables[tableName].Select(columnNamePatientActorID + " = " + row["PatientActor_ID"]);
+                // With no matching person row the claim is neither submitted nor marked with an
+                // error, but its data is still merged into the result below.
+                if (personData.Length > 0)
+                {
+                    DataRow r = personData[0];
+                    country = r[columnNameCountry].ToString();
+                    personalNo = r[columnNameDisplayedPersonalNo].ToString();
+                    EUCertificateNo = r[columnNameEuCertificate].ToString();
+                    passportNo = r[columnNamePassportNo].ToString();
+                    clinicID = (int)(row["ClinicID"]);
+                    createdDate = (DateTime)(row["CreatedDate"]);
+
+                    try
+                    {
+                        // A claim is submitted only if CountPreviousClaims returns zero for this
+                        // clinic, patient and creation date. Otherwise it is held back with a row
+                        // error.
+                        if (OpusGlobal.Instance().DentalWebService.CountPreviousClaims(clinicID, personalNo, createdDate, true) == 0)
+                        {
+                            // Rows are imported in order and never removed here, so before this
+                            // call i is the index of the claim just imported into the
+                            // SEClaimMessage table of dsToValidate. i also counts claims that were
+                            // skipped.
+                            dsToValidate = OpusGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest_V3(businessID, orgNo, i, dsToValidate, country, personalNo, EUCertificateNo, passportNo);
+                        }
+                        else
+                        {
+                            // The error goes on the row in the caller's ds, not on the copy
+                            // already imported into dsToValidate.
+                            row.RowError = "Det finns räkningar för denna patient på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan denna rad kan skickas!";
+                        }
+                    }
+                    catch (OpusException ex)
+                    {
+                        base.HandleError(ex);
+                        row.RowError = ex.Message;
+                        // Only OpusException is caught per claim. Answering No stops the batch and
+                        // returns what has been merged so far, including the current pass. Any
+                        // other exception ends the whole loop.
+                        if (DialogResult.No == OPUS.UI.General.UserMessage.ShowQuestion("Vill du fortsätta med listan?"))
+                        {
+                            final.Merge(dsToValidate);
+                            return final;
+                        }
+                    }
+                }
+                i++;
+                // final starts empty, so the first Merge takes its schema from dsToValidate. Later
+                // merges add to it or overwrite by key.
+                final.Merge(dsToValidate);
+            }
+
+            return final;
+        }
+
+        /// <summary>
+        /// Hämta och spara tandenWebServiceSvar
+        /// </summary>
+        /// <param name="businessID"></param>
+        /// <param name="clinicID"></param>
+        /// <returns></returns>
+        public DataSet ProcessClaimResponses_V3(int businessID, string clinicID)
+        {
+            return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V3(businessID, clinicID);
+        }
+
+
+
+
+
+
+
+
+
+
+
+
+
+        /// <summary>
+        /// Submit xml message to FK and save it if successfully
+        /// </summary>
+        /// <param name="dsToValidate"></param>
+        /// <returns></returns>
+        public DataSet TandenSubmitAndSaveClaimRequests_V3(string organizationNumber, ref DataSet dsToValidate, string tableName, string columnNamePatientActorID, string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
+        {
+            // Declining the testimonial question returns null and submits nothing.
+            DialogResult dlgRes = UserMessage.ShowQuestion(GetTestimonalMessage());
+            if (dlgRes == DialogResult.Yes)
+            {
+                return SubmitAndSaveClaimRequests_V3(OpusGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, dsToValidate, tableName, columnNamePatientActorID, columnNameCountry, columnNameDisplayedPersonalNo, columnNameEuCertificate, columnNamePassportNo);
+            };
+            return null;
+        }
     }
 }

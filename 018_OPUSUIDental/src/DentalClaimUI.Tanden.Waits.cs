@@ -1,6 +1,4 @@
-// Moved unchanged out of DentalClaimUI.Tanden.cs: members that wait for the FK Tanden V5-V8 schema types
-// (OPUS.DataAccess.Dental.TandenV5..V8, not yet in 022), for 009 DentalWebService members still left out (.Waits.cs pieces),
-// or for types that stand twice in 022 (ValidateClaimResponse3Type in TandenV3 and TandenV4).
+// Members of DentalClaimUI moved unchanged out of DentalClaimUI.Tanden.cs: they call FK Tanden members that still wait in 009/019 or names of another version (see the project file).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -19,6 +17,61 @@ namespace OPUS.UI.Dental
 {
 public partial class UISeTVR2008 : BaseUI
     {
+    public DataSet TandenGetErrorResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetErrorResponse(businessID);
+    }
+
+    public DataSet TandenGetSubscriptionDentalcareResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetSubscriptionDentalcareResponse(businessID);
+    }
+
+    public DataSet TandenGetTestRoundTripResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetTestRoundTripResponse(businessID);
+    }
+
+	public DataSet TandenGetPreAssessmentClaimResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetPreAssessmentClaimResponse(businessID);
+    }
+
+	public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
+    {
+        return OpusGlobal.Instance().DentalWebService.TandenGetSubmitClaimResponse(businessID);
+    }
+
+    public Guid TandenTestConnectivity_V2(string organizationNo)
+    {
+        // Guid.Empty when no business is selected.
+        if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Business))
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenTestConnectivity(_opusGlb.ActiveBusiness.ActorID, organizationNo);
+        }
+        return Guid.Empty;
+    }
+
+    public DataSet GetSeFKResponseMessageByID_V2(int SeFKResponseMessageID)
+    {
+        return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
+    }
+
+    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
+    {
+        return OpusGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V2(businessID, clinicID);
+    }
+
+    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, System.Guid requestID)
+    {
+        return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V2(businessID, clinicID, requestID);
+    }
+
+    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID)
+    {
+        return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V2(businessID, clinicID);
+    }
+
     public object ValidateRequest_V2(DataSet dsClaim, int noOfATBUsage, decimal ATBAmount, bool setTeeth, int teethCount, int untreatedTeehCount, bool resetHighCost, bool setPlannedTreatmentDate,
         DateTime plannedTreatmentDate, FKClaimMode claimMode, Form parent, bool showValidatedOkMsg)
     {
@@ -102,162 +155,6 @@ public partial class UISeTVR2008 : BaseUI
                 frmStatus.Close();
             }
         }
-    }
-
-    private DataSet SubmitAndSaveClaimRequests_V2(int businessID, string orgNo, DataSet ds, string tableName, string columnNamePatientActorID,string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
-    {
-        string countryCode;
-        string displayedPersonalNo;
-        string euCertificate;
-        string passportNo;
-
-        // Clone copies only the schema. Rows are added one claim at a time below.
-        var dsFinnished = ds.Clone();
-        DataSet dsToSent = new DataSet();
-
-        var count = 0;
-        foreach (DataRow mainRow in ds.Tables["SEClaimMessage"].Rows)
-        {
-            dsFinnished.Tables["SEClaimMessage"].ImportRow(mainRow);
-            foreach (DataRow childRow in mainRow.GetChildRows("SEClaimMessageTreatments"))
-            {
-                dsFinnished.Tables["SEClaimMessageTreatments"].ImportRow(childRow);
-            }
-
-            var patientRow = ds.Tables[tableName].Select(columnNamePatientActorID + " = " + mainRow["PatientActor_ID"]).FirstOrDefault();
-            // A claim with no matching patient row is imported but never sent, and no RowError is
-            // set.
-            if (patientRow != null)
-            {
-                countryCode = patientRow[columnNameCountry].ToString();
-                displayedPersonalNo = patientRow[columnNameDisplayedPersonalNo].ToString();
-                euCertificate = patientRow[columnNameEuCertificate].ToString();
-                passportNo = patientRow[columnNamePassportNo].ToString();
-
-                int clinicID = (int)mainRow["ClinicID"];
-
-                var createdDate = (DateTime)mainRow["CreatedDate"];
-
-                try
-                {
-                    // A row is sent only when this patient has no earlier unsent claims at the
-                    // clinic before its CreatedDate. Claims must therefore go out in date order.
-                    if (OpusGlobal.Instance().DentalWebService.CountPreviousClaims(clinicID, displayedPersonalNo, createdDate, true) == 0)
-                    {
-                        // The returned dataset replaces dsFinnished, so later rows are imported
-                        // into the service's result. count is the position of this main row in
-                        // dsFinnished. It is advanced for skipped rows too, because every main row
-                        // is imported before the checks.
-                        dsFinnished = OpusGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest_V2(businessID, orgNo, count, dsFinnished, countryCode, displayedPersonalNo, euCertificate, passportNo);
-                    }
-                    else
-                    {
-                        // The error is set on the caller's row in ds, not on the copy already
-                        // imported into dsFinnished.
-                        mainRow.RowError = "Det finns räkningar för denna patient på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan denna rad kan skickas!";
-                    }
-                }
-                catch (OpusException ex)
-                {
-                    this.HandleError(ex);
-                    mainRow.RowError = ex.Message;
-                    if (DialogResult.No == UserMessage.ShowQuestion("Vill du fortsätta med listan?"))
-                    {
-                        // Answering No stops the loop. Rows not yet reached are not imported into
-                        // the result.
-                        dsToSent.Merge(dsFinnished);
-                        return dsToSent;
-                    }
-                }
-            }
-
-            count = count + 1;
-            dsToSent.Merge(dsFinnished);
-        }
-
-        return dsToSent;
-
-
-
-
-    }
-
-    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID)
-    {
-        return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V2(businessID, clinicID);
-    }
-
-    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, System.Guid requestID)
-    {
-        return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V2(businessID, clinicID, requestID);
-    }
-
-    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
-    {
-        return OpusGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V2(businessID, clinicID);
-    }
-
-    public DataSet GetSeFKResponseMessageByID_V2(int SeFKResponseMessageID)
-    {
-        return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
-    }
-
-    public Guid TandenTestConnectivity_V2(string organizationNo)
-    {
-        // Guid.Empty when no business is selected.
-        if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Business))
-        {
-            return OpusGlobal.Instance().DentalWebService.TandenTestConnectivity(_opusGlb.ActiveBusiness.ActorID, organizationNo);
-        }
-        return Guid.Empty;
-    }
-
-	public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
-    {
-        return OpusGlobal.Instance().DentalWebService.TandenGetSubmitClaimResponse(businessID);
-    }
-
-	public DataSet TandenGetPreAssessmentClaimResponse_V2(int businessID)
-    {
-        return OpusGlobal.Instance().DentalWebService.TandenGetPreAssessmentClaimResponse(businessID);
-    }
-
-    public DataSet TandenGetTestRoundTripResponse_V2(int businessID)
-    {
-        return OpusGlobal.Instance().DentalWebService.TandenGetTestRoundTripResponse(businessID);
-    }
-
-    public DataSet TandenGetSubscriptionDentalcareResponse_V2(int businessID)
-    {
-        return OpusGlobal.Instance().DentalWebService.TandenGetSubscriptionDentalcareResponse(businessID);
-    }
-
-    public DataSet TandenGetErrorResponse_V2(int businessID)
-    {
-        return OpusGlobal.Instance().DentalWebService.TandenGetErrorResponse(businessID);
-    }
-
-    /// <summary>
-    /// Submits and saves each claim in the dataset, using the patient data found in the given table and columns.
-    /// Returns null if the user does not confirm.
-    /// </summary>
-    /// <param name="organizationNumber"></param>
-    /// <param name="dsToValidate"></param>
-    /// <param name="tableName"></param>
-    /// <param name="columnNamePatientActorID"></param>
-    /// <param name="columnNameCountry"></param>
-    /// <param name="columnNameDisplayedPersonalNo"></param>
-    /// <param name="columnNameEuCertificate"></param>
-    /// <param name="columnNamePassportNo"></param>
-    public DataSet TandenSubmitAndSaveClaimRequests_V2(string organizationNumber, ref DataSet dsToValidate, string tableName, string columnNamePatientActorID, string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
-    {
-        DialogResult result = UserMessage.ShowQuestion(GetTestimonalMessage());
-        if (DialogResult.Yes == result)
-        {
-            return this.SubmitAndSaveClaimRequests_V2(OpusGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, dsToValidate, tableName, columnNamePatientActorID, columnNameCountry, columnNameDisplayedPersonalNo, columnNameEuCertificate, columnNamePassportNo);
-        }
-
-        return null;
     }
     }
 }

@@ -133,5 +133,104 @@ namespace OPUS.Server.Facade
 
 
 
+
+
+
+
+
+
+
+
+
+        public DataSet TandenSaveDentalCareContract(DataSet dsToSave)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.TandenSaveDentalCareContract(dsToSave);
+
+        }
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+        public DataSet GetClaimMessageByClinicID(string clinicID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetClaimMessageByClinicID(clinicID);
+
+        }
+
+        public DataSet GetClaimMessageInfoByClinicID(string clinicID, int fkActorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetClaimMessageInfoByClinicID(clinicID, fkActorID);
+
+        }
+
+        public DataSet GetSubscriptionInfoByClinicID(string clinicID, int fkActorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSubscriptionInfoByClinicID(clinicID, fkActorID);
+        }
+
+
+
+        public DataSet GetClaimMessageByID(int id)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetClaimMessageByID(id);
+        }
+
+        public DataSet GetClaimMessageByRecordID(List<int> recordID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetClaimMessageByRecordID(recordID);
+        }
+
+        public DataSet GetNewClaimMessageByRecordID(List<int> recordID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetNewClaimMessageByRecordID(recordID);
+        }
+
+        public int CountPreviousClaims(int ClinicID, string PatientID, DateTime date, bool onlyNonSubmitted)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            // onlyNonSubmitted is passed through unchanged. Which claims it includes is decided by
+            // the data layer.
+            return tandenFacade.CountPreviousClaims(ClinicID, PatientID, date, onlyNonSubmitted);
+        }
     }
 }

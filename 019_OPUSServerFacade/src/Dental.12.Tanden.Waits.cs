@@ -1,4 +1,4 @@
-// Members of Dental moved unchanged out of Dental.12.Tanden.cs: they wait for 022 Tanden facade members still left out or FK schema types written nowhere (see the project file).
+// Members of Dental moved unchanged out of Dental.12.Tanden.cs: they wait for 022 Tanden facade members still left out or called in another form (see the project file).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -12,16 +12,18 @@ namespace OPUS.Server.Facade
 {
     public partial class Dental : Base
     {
-        /// <summary>
-        /// Each call builds a fresh TandenFacade and copies this session's LoginInfo onto it before
-        /// use, so the data layer runs under the caller's session. Dropping the assignment would
-        /// run the call with no session.
-        /// </summary>
-        public DataSet GetTreatmentPeriodStart(int actorID)
+        public DataSet GetSePreDefDentalContractByBusinessID(int businessID)
         {
             TandenFacade tanFacade = new TandenFacade();
             tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.GetTreatmentPeriodStart(actorID);
+            return tanFacade.GetSePreDefDentalContractByBusinessID(businessID);
+        }
+
+        public DataSet ProcessDentalCareContractResponses(int businessID, string clinicID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.ProcessDentalCareContractResponses(businessID, clinicID);
         }
 
         /// <summary>
@@ -33,45 +35,6 @@ namespace OPUS.Server.Facade
             TandenFacade tanFacade = new TandenFacade();
             tanFacade.LoginInfo = LoginInfo;
             return tanFacade.ProcessClaimResponses(businessID, clinicID);
-        }
-
-        public DataSet ProcessDentalCareContractResponses(int businessID, string clinicID)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.ProcessDentalCareContractResponses(businessID, clinicID);
-        }
-
-        public DataSet GetDentalExaminationById(int ExaminationID)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.GetDentalExaminationById(ExaminationID);
-        }
-
-        public DataSet GetDentalExaminationFIById(int ExaminationID)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.GetDentalExaminationFIById(ExaminationID);
-        }
-
-        /// <summary>
-        /// The caller's DataSet is passed straight through, and the DataSet the facade returns is
-        /// handed back unchanged.
-        /// </summary>
-        public DataSet InsertDentalExaminationFI(global::System.Data.DataSet dataSetToUse)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.InsertDentalExaminationFI(dataSetToUse);
-        }
-
-        public DataSet GetSePreDefDentalContractByBusinessID(int businessID)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.GetSePreDefDentalContractByBusinessID(businessID);
         }
     }
 }

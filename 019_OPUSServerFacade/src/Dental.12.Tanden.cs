@@ -70,5 +70,44 @@ namespace OPUS.Server.Facade
 
 
 
+        /// <summary>
+        /// Each call builds a fresh TandenFacade and copies this session's LoginInfo onto it before
+        /// use, so the data layer runs under the caller's session. Dropping the assignment would
+        /// run the call with no session.
+        /// </summary>
+        public DataSet GetTreatmentPeriodStart(int actorID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.GetTreatmentPeriodStart(actorID);
+        }
+
+
+
+        public DataSet GetDentalExaminationById(int ExaminationID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.GetDentalExaminationById(ExaminationID);
+        }
+
+        public DataSet GetDentalExaminationFIById(int ExaminationID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.GetDentalExaminationFIById(ExaminationID);
+        }
+
+        /// <summary>
+        /// The caller's DataSet is passed straight through, and the DataSet the facade returns is
+        /// handed back unchanged.
+        /// </summary>
+        public DataSet InsertDentalExaminationFI(global::System.Data.DataSet dataSetToUse)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.InsertDentalExaminationFI(dataSetToUse);
+        }
+
     }
 }

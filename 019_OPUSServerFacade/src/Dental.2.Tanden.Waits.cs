@@ -1,4 +1,4 @@
-// Members of Dental moved unchanged out of Dental.2.Tanden.cs: they wait for 022 Tanden facade members still left out or FK schema types written nowhere (see the project file).
+// Members of Dental moved unchanged out of Dental.2.Tanden.cs: they wait for 022 Tanden facade members still left out or called in another form (see the project file).
 using System;
 using System.Data;
 using System.Data.SqlClient;
@@ -10,21 +10,18 @@ namespace OPUS.Server.Facade
 {
 	public partial class Dental : OPUS.Server.Facade.Base
     {
-		/// <summary>
-		/// Round-trip testing method TandenRTRequest
-		/// </summary>
-		public Guid TandenTestRoundTrip_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID)
+		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID, Guid requestID)
 		{
 			TandenFacade tandenFacade = new TandenFacade();
 			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenTestRoundTrip_V3(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
-		}
+			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID, requestID);
+		}		
 
-		public Guid TandenTestConnectivity_V3(string strUserSSN, int businessID, string organizationNo)
+		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, Guid requestID)
 		{
 			TandenFacade tandenFacade = new TandenFacade();
 			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenTestConnectivity_V3(strUserSSN, businessID, organizationNo);
+			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID, requestID);
 		}
 
 		/// <summary>
@@ -39,39 +36,21 @@ namespace OPUS.Server.Facade
 			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID);
 		}
 
-		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, Guid requestID)
+		public Guid TandenTestConnectivity_V3(string strUserSSN, int businessID, string organizationNo)
 		{
 			TandenFacade tandenFacade = new TandenFacade();
 			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID, requestID);
+			return tandenFacade.TandenTestConnectivity_V3(strUserSSN, businessID, organizationNo);
 		}
 
 		/// <summary>
-		/// Gets all messages with type TestRoundTripResponse
+		/// Round-trip testing method TandenRTRequest
 		/// </summary>
-		/// <returns>A dataset that needs to be saved to DB</returns>
-		public DataSet TandenGetTestRoundTripResponse_V3(int businessID)
+		public Guid TandenTestRoundTrip_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID)
 		{
 			TandenFacade tandenFacade = new TandenFacade();
 			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.GetTestRoundTripResponse_V3(businessID);
+			return tandenFacade.TandenTestRoundTrip_V3(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
 		}
-
-		/// <summary>
-		/// Overload without requestID; the overload below also forwards one request id.
-		/// </summary>
-		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID);
-		}
-
-		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID, Guid requestID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID, requestID);
-		}		
     }
 }

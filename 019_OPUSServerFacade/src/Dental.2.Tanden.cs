@@ -352,5 +352,30 @@ namespace OPUS.Server.Facade
 
 
 
+
+
+
+
+		/// <summary>
+		/// Gets all messages with type TestRoundTripResponse
+		/// </summary>
+		/// <returns>A dataset that needs to be saved to DB</returns>
+		public DataSet TandenGetTestRoundTripResponse_V3(int businessID)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = this.LoginInfo;
+			return tandenFacade.GetTestRoundTripResponse_V3(businessID);
+		}
+
+		/// <summary>
+		/// Overload without requestID; the overload below also forwards one request id.
+		/// </summary>
+		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = this.LoginInfo;
+			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID);
+		}
+
     }
 }

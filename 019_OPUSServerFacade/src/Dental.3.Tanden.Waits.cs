@@ -1,4 +1,4 @@
-// Members of Dental moved unchanged out of Dental.3.Tanden.cs: they wait for 022 Tanden facade members still left out or FK schema types written nowhere (see the project file).
+// Members of Dental moved unchanged out of Dental.3.Tanden.cs: they wait for 022 Tanden facade members still left out or called in another form (see the project file).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -7,207 +7,29 @@ namespace OPUS.Server.Facade
 {
     public partial class Dental : Base
     {
-        /// <summary>
-        /// dsToValidate is passed by ref, so the caller's variable can point to a different DataSet
-        /// after validation.
-        /// </summary>
-        public OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type TandenValidateClaimRequest_V4(string strUserSSN, int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, OPUS.Main.FKClaimMode claimMode)
+        public DataSet TandenGetSubmitClaimResponse_V4(int businessID)
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
             tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.TandenValidateClaimRequest_V4(strUserSSN, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, claimMode);
+            return tandenFacade.GetSubmitClaimResponse_V4(businessID);
         }
 
-        /// <summary>
-        /// stbAmount defaults to 0m, so callers that omit it save no STB amount. The short overload
-        /// below forwards only the DataSet and the response.
-        /// </summary>
-        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, decimal atbAmount, bool preassessment, decimal stbAmount = 0m)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.SaveClaimRequest_V4(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount);
-        }
-
-        /// <summary>
-        /// This overload passes none of the license, customer, record text or amount arguments.
-        /// Those are left to whatever the data-layer overload does without them.
-        /// </summary>
-        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.SaveClaimRequest_V4(dsToValidate, claimResponseType);
-        }
-
-        public void UpdateSeFkPatientActorRecordMessage_V4(int patientID, OPUS.Main.RecordMessageType recordMessageStartTreatment, OPUS.Main.RecordMessageType recordMessageHighCost)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.UpdateSeFkPatientActorRecordMessage_V4(patientID, recordMessageStartTreatment, recordMessageHighCost);
-        }
-
-        /// <summary>
-        /// This runs inside the caller's transaction through the ref connection and transaction.
-        /// Nothing is committed here, so the change is only kept if the caller commits.
-        /// </summary>
-        public void UpdateSeClaimMessageActive_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, int seClaimMessageID, bool active)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.UpdateSeClaimMessageActive_V4(ref sqlConn, ref sqlTransaction, seClaimMessageID, active);
-        }
-
-        /// <summary>
-        /// This is part of the caller's transaction, like the other ref connection methods. The
-        /// updated rows are written only when the caller commits.
-        /// </summary>
-        public void UpdateSeClaimMessageTreated_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, DataSet updatedDataSet)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.UpdateSeClaimMessageTreated_V4(ref sqlConn, ref sqlTransaction, updatedDataSet);
-        }
-
-        /// <summary>
-        /// The IDs are applied inside the caller's transaction. What an empty list does is left to
-        /// the data layer.
-        /// </summary>
-        public void UpdateSeContractMessageTreated_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, List<int> idToUpdate)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.UpdateSeContractMessageTreated_V4(ref sqlConn, ref sqlTransaction, idToUpdate);
-        }
-
-        /// <summary>
-        /// resetTreatments is passed through unchanged. The write belongs to the caller's
-        /// transaction.
-        /// </summary>
-        public void UpdateSeClaimMessage_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, DataSet updatedDataSet, bool resetTreatments)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.UpdateSeClaimMessage_V4(ref sqlConn, ref sqlTransaction, updatedDataSet, resetTreatments);
-        }
-
-        /// <summary>
-        /// This forwards to a data-layer method whose name uses a lowercase "care". The write
-        /// belongs to the caller's transaction.
-        /// </summary>
-        public void UpdateSeDentalCareContractMessage_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, DataSet updatedDataSet)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.UpdateSeDentalcareContractMessage_V4(ref sqlConn, ref sqlTransaction, updatedDataSet);
-        }
-
-        /// <summary>
-        /// All correction fields are written in one call inside the caller's transaction.
-        /// setTreated is passed on as given.
-        /// </summary>
-        public void UpdateSeClaimMessageCorrection_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, int seClaimMessageID, bool correctionAuto, decimal correctionAmount, int correctionPATDR_ID, int correctionFKDR_ID, short correctionType, bool setTreated)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.UpdateSeClaimMessageCorrection_V4(ref sqlConn, ref sqlTransaction, seClaimMessageID, correctionAuto, correctionAmount, correctionPATDR_ID, correctionFKDR_ID, correctionType, setTreated);
-        }
-
-        public bool SetPatient100ByJournalID_V4(List<int> ID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.SetPatient100ByJournalID_V4(ID);
-        }
-
-        public bool UpdateClaimIDBySeClaimMessageID_V4(int SeClaimMessageID, string newClaimID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.UpdateClaimIDBySeClaimMessageID_V4(SeClaimMessageID, newClaimID);
-        }
-
-        public bool DeletePaymentSpecificationByID_V4(int SeFKResponseMessageID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.DeletePaymentSpecificationByID_V4(SeFKResponseMessageID);
-        }
-
-        public bool DeleteDentalContractMesssageByID_V4(int SeDentalCareContractMessageID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.DeleteDentalContractMesssageByID_V4(SeDentalCareContractMessageID);
-        }
-
-        /// <summary>
-        /// The request IDs are marked as handled inside the caller's transaction. If the caller
-        /// rolls back, the responses count as unhandled again.
-        /// </summary>
-        public void SaveHandledFKResponseMessages_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, List<Guid> requestID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.SaveHandledFKResponseMessages_V4(ref sqlConn, ref sqlTransaction, requestID);
-        }
-
-        /// <summary>
-        /// Returns a Guid from the data layer. The caller keeps it to fetch the matching response
-        /// later through TandenGetMessage_V4 with a requestID.
-        /// </summary>
-        public Guid TandenPreAssessmentClaimRequest_V4(string strUserSSN,int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.TandenPreAssessmentClaimRequest_V4(strUserSSN, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
-        }
-
-        /// <summary>
-        /// dsToValidate is passed by ref and can be replaced. The int result comes from the data
-        /// layer unchanged.
-        /// </summary>
-        public int TandenPreAssessmentSTBRequest_V4(string strUserSSN, int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, string cause)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.TandenPreAssessmentSTBRequest_V4(strUserSSN, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, cause);
-        }
-
-        /// <summary>
-        /// The data-layer method name differs in case ("Dentalcare" versus "DentalCare") from the
-        /// submit call. Keep the exact name when editing.
-        /// </summary>
-        public Guid TandenModifyDentalCareContract_V4(DataRow contractRow, string strUserSSN, int businessID, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        public Guid TandenTestRoundTrip_V4(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID) 
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
             tandenFacade.LoginInfo = LoginInfo;
-            return tandenFacade.TandenModifyDentalCareContract_V4(contractRow, strUserSSN, businessID, country, displayedPersonalNo, euCertificate, passportNo);
+            return tandenFacade.TandenTestRoundTrip_V4(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
         }
 
         /// <summary>
-        /// ds is passed by ref, so after the call the caller's variable can point to a different
-        /// DataSet.
+        /// currentRow is forwarded as given. Which row it selects in dsToValidate is up to the data
+        /// layer.
         /// </summary>
-        public Guid TandenUpdateSubscription_V4(string strUserSSN, int businessID, string organizationNumber, ref DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        public DataSet TandenSubmitAndSaveClaimRequest_V4(string strUserSSN, int businessID, string organizationNumber, int currentRow, DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
             tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.TandenUpdateSubscription_V4(strUserSSN, businessID, organizationNumber, ref ds, country, displayedPersonalNo, euCertificate, passportNo);
-        }
-
-        public void TandenCreateSeTVR2008StartTreatmentRecord_V4(int employeeLicenseID, int businessLicenseID, int customerID, int userID, DateTime dtmStartTreatmentDate, string recordText, int codeX)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.CreateSeTVR2008StartTreatmentRecord_V4(employeeLicenseID, businessLicenseID, customerID, userID, dtmStartTreatmentDate, recordText, codeX);
-        }
-
-        public void TandenCreateSeTVR2008HighCostRecord_V4(int employeeLicenseID, int businessLicenseID, int customerID, int userID, DateTime dtmCreateDate, DateTime dtmReferenceDate, string recordText, string state, decimal amount, int codeX)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            tandenFacade.CreateSeTVR2008HighCostRecord_V4(employeeLicenseID, businessLicenseID, customerID, userID, dtmCreateDate, dtmReferenceDate, recordText, state, amount, codeX);
+            return tandenFacade.TandenSubmitAndSaveClaimRequest_V4(strUserSSN, businessID, organizationNumber, currentRow, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
         }
 
         /// <summary>
@@ -222,41 +44,80 @@ namespace OPUS.Server.Facade
         }
 
         /// <summary>
-        /// currentRow is forwarded as given. Which row it selects in dsToValidate is up to the data
-        /// layer.
+        /// ds is passed by ref, so after the call the caller's variable can point to a different
+        /// DataSet.
         /// </summary>
-        public DataSet TandenSubmitAndSaveClaimRequest_V4(string strUserSSN, int businessID, string organizationNumber, int currentRow, DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        public Guid TandenUpdateSubscription_V4(string strUserSSN, int businessID, string organizationNumber, ref DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
             tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.TandenSubmitAndSaveClaimRequest_V4(strUserSSN, businessID, organizationNumber, currentRow, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
-        }
-
-        public Guid TandenTestRoundTrip_V4(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID) 
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = LoginInfo;
-            return tandenFacade.TandenTestRoundTrip_V4(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
+            return tandenFacade.TandenUpdateSubscription_V4(strUserSSN, businessID, organizationNumber, ref ds, country, displayedPersonalNo, euCertificate, passportNo);
         }
 
         /// <summary>
-        /// This is a second overload, and it is virtual. It takes actor IDs instead of a DataSet.
-        /// alwaysCheck is forwarded so the data layer decides whether to repeat a check.
+        /// The data-layer method name differs in case ("Dentalcare" versus "DentalCare") from the
+        /// submit call. Keep the exact name when editing.
         /// </summary>
-        public virtual void TandenCheckPatients_V4(System.Collections.Generic.List<int> actors, int businessID, string userSSN, string orgNo, bool alwaysCheck)
+        public Guid TandenModifyDentalCareContract_V4(DataRow contractRow, string strUserSSN, int businessID, string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
-            // The local variable is named client, but it is the same per-call TandenFacade used
-            // elsewhere in this class.
-            OPUS.DataAccess.Dental.TandenFacade client = new OPUS.DataAccess.Dental.TandenFacade();
-            client.LoginInfo = this.LoginInfo;
-            client.CheckPatients_V4(actors, businessID, userSSN, orgNo, alwaysCheck);
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = LoginInfo;
+            return tandenFacade.TandenModifyDentalCareContract_V4(contractRow, strUserSSN, businessID, country, displayedPersonalNo, euCertificate, passportNo);
         }
 
-        public DataSet TandenGetSubmitClaimResponse_V4(int businessID)
+        /// <summary>
+        /// dsToValidate is passed by ref and can be replaced. The int result comes from the data
+        /// layer unchanged.
+        /// </summary>
+        public int TandenPreAssessmentSTBRequest_V4(string strUserSSN, int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, string cause)
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
             tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.GetSubmitClaimResponse_V4(businessID);
+            return tandenFacade.TandenPreAssessmentSTBRequest_V4(strUserSSN, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, cause);
+        }
+
+        /// <summary>
+        /// Returns a Guid from the data layer. The caller keeps it to fetch the matching response
+        /// later through TandenGetMessage_V4 with a requestID.
+        /// </summary>
+        public Guid TandenPreAssessmentClaimRequest_V4(string strUserSSN,int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.TandenPreAssessmentClaimRequest_V4(strUserSSN, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
+        }
+
+        /// <summary>
+        /// This overload passes none of the license, customer, record text or amount arguments.
+        /// Those are left to whatever the data-layer overload does without them.
+        /// </summary>
+        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.SaveClaimRequest_V4(dsToValidate, claimResponseType);
+        }
+
+        /// <summary>
+        /// stbAmount defaults to 0m, so callers that omit it save no STB amount. The short overload
+        /// below forwards only the DataSet and the response.
+        /// </summary>
+        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, decimal atbAmount, bool preassessment, decimal stbAmount = 0m)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.SaveClaimRequest_V4(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount);
+        }
+
+        /// <summary>
+        /// dsToValidate is passed by ref, so the caller's variable can point to a different DataSet
+        /// after validation.
+        /// </summary>
+        public OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type TandenValidateClaimRequest_V4(string strUserSSN, int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, OPUS.Main.FKClaimMode claimMode)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.TandenValidateClaimRequest_V4(strUserSSN, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, claimMode);
         }
     }
 }

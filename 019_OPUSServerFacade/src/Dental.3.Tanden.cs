@@ -217,5 +217,154 @@ namespace OPUS.Server.Facade
 
 
 
+
+
+
+        public void UpdateSeFkPatientActorRecordMessage_V4(int patientID, OPUS.Main.RecordMessageType recordMessageStartTreatment, OPUS.Main.RecordMessageType recordMessageHighCost)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.UpdateSeFkPatientActorRecordMessage_V4(patientID, recordMessageStartTreatment, recordMessageHighCost);
+        }
+
+        /// <summary>
+        /// This runs inside the caller's transaction through the ref connection and transaction.
+        /// Nothing is committed here, so the change is only kept if the caller commits.
+        /// </summary>
+        public void UpdateSeClaimMessageActive_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, int seClaimMessageID, bool active)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.UpdateSeClaimMessageActive_V4(ref sqlConn, ref sqlTransaction, seClaimMessageID, active);
+        }
+
+        /// <summary>
+        /// This is part of the caller's transaction, like the other ref connection methods. The
+        /// updated rows are written only when the caller commits.
+        /// </summary>
+        public void UpdateSeClaimMessageTreated_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, DataSet updatedDataSet)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.UpdateSeClaimMessageTreated_V4(ref sqlConn, ref sqlTransaction, updatedDataSet);
+        }
+
+        /// <summary>
+        /// The IDs are applied inside the caller's transaction. What an empty list does is left to
+        /// the data layer.
+        /// </summary>
+        public void UpdateSeContractMessageTreated_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, List<int> idToUpdate)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.UpdateSeContractMessageTreated_V4(ref sqlConn, ref sqlTransaction, idToUpdate);
+        }
+
+        /// <summary>
+        /// resetTreatments is passed through unchanged. The write belongs to the caller's
+        /// transaction.
+        /// </summary>
+        public void UpdateSeClaimMessage_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, DataSet updatedDataSet, bool resetTreatments)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.UpdateSeClaimMessage_V4(ref sqlConn, ref sqlTransaction, updatedDataSet, resetTreatments);
+        }
+
+        /// <summary>
+        /// This forwards to a data-layer method whose name uses a lowercase "care". The write
+        /// belongs to the caller's transaction.
+        /// </summary>
+        public void UpdateSeDentalCareContractMessage_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, DataSet updatedDataSet)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.UpdateSeDentalcareContractMessage_V4(ref sqlConn, ref sqlTransaction, updatedDataSet);
+        }
+
+        /// <summary>
+        /// All correction fields are written in one call inside the caller's transaction.
+        /// setTreated is passed on as given.
+        /// </summary>
+        public void UpdateSeClaimMessageCorrection_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, int seClaimMessageID, bool correctionAuto, decimal correctionAmount, int correctionPATDR_ID, int correctionFKDR_ID, short correctionType, bool setTreated)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.UpdateSeClaimMessageCorrection_V4(ref sqlConn, ref sqlTransaction, seClaimMessageID, correctionAuto, correctionAmount, correctionPATDR_ID, correctionFKDR_ID, correctionType, setTreated);
+        }
+
+        public bool SetPatient100ByJournalID_V4(List<int> ID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.SetPatient100ByJournalID_V4(ID);
+        }
+
+        public bool UpdateClaimIDBySeClaimMessageID_V4(int SeClaimMessageID, string newClaimID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.UpdateClaimIDBySeClaimMessageID_V4(SeClaimMessageID, newClaimID);
+        }
+
+        public bool DeletePaymentSpecificationByID_V4(int SeFKResponseMessageID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.DeletePaymentSpecificationByID_V4(SeFKResponseMessageID);
+        }
+
+        public bool DeleteDentalContractMesssageByID_V4(int SeDentalCareContractMessageID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.DeleteDentalContractMesssageByID_V4(SeDentalCareContractMessageID);
+        }
+
+        /// <summary>
+        /// The request IDs are marked as handled inside the caller's transaction. If the caller
+        /// rolls back, the responses count as unhandled again.
+        /// </summary>
+        public void SaveHandledFKResponseMessages_V4(ref System.Data.SqlClient.SqlConnection sqlConn, ref System.Data.SqlClient.SqlTransaction sqlTransaction, List<Guid> requestID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.SaveHandledFKResponseMessages_V4(ref sqlConn, ref sqlTransaction, requestID);
+        }
+
+
+
+
+
+        public void TandenCreateSeTVR2008StartTreatmentRecord_V4(int employeeLicenseID, int businessLicenseID, int customerID, int userID, DateTime dtmStartTreatmentDate, string recordText, int codeX)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.CreateSeTVR2008StartTreatmentRecord_V4(employeeLicenseID, businessLicenseID, customerID, userID, dtmStartTreatmentDate, recordText, codeX);
+        }
+
+        public void TandenCreateSeTVR2008HighCostRecord_V4(int employeeLicenseID, int businessLicenseID, int customerID, int userID, DateTime dtmCreateDate, DateTime dtmReferenceDate, string recordText, string state, decimal amount, int codeX)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            tandenFacade.CreateSeTVR2008HighCostRecord_V4(employeeLicenseID, businessLicenseID, customerID, userID, dtmCreateDate, dtmReferenceDate, recordText, state, amount, codeX);
+        }
+
+
+
+
+        /// <summary>
+        /// This is a second overload, and it is virtual. It takes actor IDs instead of a DataSet.
+        /// alwaysCheck is forwarded so the data layer decides whether to repeat a check.
+        /// </summary>
+        public virtual void TandenCheckPatients_V4(System.Collections.Generic.List<int> actors, int businessID, string userSSN, string orgNo, bool alwaysCheck)
+        {
+            // The local variable is named client, but it is the same per-call TandenFacade used
+            // elsewhere in this class.
+            OPUS.DataAccess.Dental.TandenFacade client = new OPUS.DataAccess.Dental.TandenFacade();
+            client.LoginInfo = this.LoginInfo;
+            client.CheckPatients_V4(actors, businessID, userSSN, orgNo, alwaysCheck);
+        }
+
     }
 }

@@ -1,4 +1,4 @@
-// Members of Dental moved unchanged out of Dental.Tanden.cs: they wait for 022 Tanden facade members still left out or FK schema types written nowhere (see the project file).
+// Members of Dental moved unchanged out of Dental.Tanden.cs: they wait for 022 Tanden facade members still left out or called in another form (see the project file).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -13,11 +13,18 @@ namespace OPUS.Server.Facade
 {
   public partial class Dental : Base, IDisposable
     {
-    public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
+    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
     {
       TandenFacade tf = new TandenFacade();
       tf.LoginInfo = this.LoginInfo;
-      return tf.GetSubmitClaimResponse_V2(businessID);
+      return tf.ProcessDentalCareContractResponses_V2(businessID, clinicID);
+    }
+
+    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, Guid requestID)
+    {
+      TandenFacade tf = new TandenFacade();
+      tf.LoginInfo = this.LoginInfo;
+      return tf.ProcessClaimResponses_V2(businessID, clinicID, requestID);
     }
 
     /// <summary>
@@ -31,18 +38,11 @@ namespace OPUS.Server.Facade
       return tf.ProcessClaimResponses_V2(businessID, clinicID);
     }
 
-    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, Guid requestID)
+    public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
     {
       TandenFacade tf = new TandenFacade();
       tf.LoginInfo = this.LoginInfo;
-      return tf.ProcessClaimResponses_V2(businessID, clinicID, requestID);
-    }
-
-    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
-    {
-      TandenFacade tf = new TandenFacade();
-      tf.LoginInfo = this.LoginInfo;
-      return tf.ProcessDentalCareContractResponses_V2(businessID, clinicID);
+      return tf.GetSubmitClaimResponse_V2(businessID);
     }
     }
 }

@@ -469,5 +469,8 @@ namespace OPUS.Server.Facade
 
 
 
+
+
+
     }
 }

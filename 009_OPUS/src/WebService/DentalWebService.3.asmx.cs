@@ -443,5 +443,522 @@ namespace OPUS.WebService
 		}
 
 		#endregion
+
+		/// <summary>
+		/// The certificate, the attachment bytes and endflag go through unchanged. The caller
+		/// supplies userId here, and no identity number is read from the active user.
+		/// </summary>
+		public OPUS.DataAccess.Dental.TandenV6.ReceiptType FileSendAttachment_V6(int businessID,
+			string clinicId,
+			string orgNumber,
+			string userId,
+			string filename,
+			string contentType,
+			byte[] base64Content,
+			string externalId,
+			string transactionid,
+			bool endflag,
+			Guid requestId,
+			X509Certificate2 cert)
+		{
+				using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+				{
+						facade.LoginInfo = LoginInfo;
+
+						return facade.FileSendAttachment_V6(businessID, clinicId, orgNumber, userId, filename, contentType, base64Content, externalId, transactionid, endflag, requestId, cert);
+				}
+		}
+
+		public Guid TandenModifyDentalCareContract_V7(DataRow contractRow, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+				// The same Actor cast as in the submit method applies. It runs before the facade
+				// call, so a wrong business type fails early.
+				int actorID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
+
+				return facade.TandenModifyDentalCareContract_V7(contractRow, _personalIdentityNumber, actorID, country, displayedPersonalNo, euCertificate, passportNo);
+			}
+		}
+
+		public Guid TandenSubmitDentalCareContract_V7(DataRow contractRow, List<string> diagnosisList, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+				// The actor ID comes from the active business cast to Actor. It throws if that
+				// business is not an Actor.
+				int actorID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
+
+				return facade.TandenSubmitDentalCareContract_V7(contractRow, diagnosisList, _personalIdentityNumber, actorID, country, displayedPersonalNo, euCertificate, passportNo);
+			}
+		}
+
+
+
+		public DataSet TandenRegisterPatient_V7(int businessID, string orgNo, string country, int actorID, string surname, string name, DateTime birthdate, string displayedPersonalNo, string euCertficate, string passportNo)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+
+				// Here the identity number is the second argument, after businessID, unlike the
+				// check methods where it comes first.
+				return facade.TandenRegisterPatient_V7(businessID, _personalIdentityNumber, orgNo, country, actorID, surname, name, birthdate, displayedPersonalNo, euCertficate, passportNo);
+			}
+		}
+
+		/// <summary>
+		/// override24 goes to the facade unchanged. What it overrides is decided there.
+		/// </summary>
+		public DataSet TandenCheckPatient_V7(int businessID, 
+																string clinicID,
+																string orgNo,
+																int patientActorID, 
+																string displayedPersonalNo, 
+																string country, 
+																string euCertificate, 
+																string passportNo, 
+																bool override24)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+
+				return facade.TandenCheckPatient_V7(_personalIdentityNumber, businessID, clinicID, orgNo, patientActorID, displayedPersonalNo, country, euCertificate, passportNo, override24);
+			}
+		}
+
+		/// <summary>
+		/// The column names tell the facade where in ds to find each patient field. The identity
+		/// number comes from the active user.
+		/// </summary>
+		public virtual DataSet TandenCheckPatients_V7(int businessID, 
+																		string clinicID,
+																		string orgNo,
+																		DataSet ds,
+																		string tableName,
+																		string columnNamePatientActorID,
+																		string columnNameCountry,
+																		string columnNameDisplayedPersonalNo,
+																		string columnNameEuCertificate,
+																		string columnNamePassportNo)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+
+				return facade.TandenCheckPatients_V7(_personalIdentityNumber, businessID, clinicID, orgNo, ds, tableName, columnNamePatientActorID, columnNameCountry, columnNameDisplayedPersonalNo, columnNameEuCertificate, columnNamePassportNo);
+			}
+		}
+
+		/// <summary>
+		/// sqlCon and trans are ref parameters. Whatever connection and transaction the facade
+		/// leaves in them are what the caller sees afterwards, and later calls can share them.
+		/// </summary>
+		public DataSet TandenReverseAndSaveClaimRequest_V6(int businessID, string organizationNumber, DataSet dsToReverse, ref SqlConnection sqlCon, ref SqlTransaction trans)
+		{ 
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+
+				return facade.TandenReverseAndSaveClaimRequest_V6(_personalIdentityNumber, businessID, organizationNumber, dsToReverse, ref sqlCon, ref trans);
+			}
+		}
+
+        /// <summary>
+        /// The certificate comes from the facade by businessID and is returned to the caller as is.
+        /// </summary>
+        public X509Certificate2 GetTandenCertificate_V6(int businessID)
+        {
+            using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+            {
+                facade.LoginInfo = LoginInfo;
+
+                return facade.GetTandenCertificate_V6(businessID);
+            }
+        }
+
+        public int CountUnsubmittedDentalContractMsg_V6(int PatientID)
+        {
+            using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+            {
+                facade.LoginInfo = LoginInfo;
+
+                return facade.CountUnsubmittedDentalContractMsg_V6(PatientID);
+            }
+        }
+
+        public DataSet GetClaimMessageByRequestID_V6(Guid requestID, bool includeTreatments)
+        {
+            using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+            {
+                facade.LoginInfo = LoginInfo;
+
+                return facade.GetClaimMessageByRequestID_V6(requestID, includeTreatments);
+            }
+        }
+
+        public int CountInvoiceByRequestID_V6(Guid requestID)
+        {
+            using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+            {
+                facade.LoginInfo = LoginInfo;
+
+                return facade.CountInvoiceByRequestID_V6(requestID);
+            }
+        }
+
+        /// <summary>
+        /// This method returns nothing, so the caller sees a failure only as an exception from the
+        /// facade.
+        /// </summary>
+        public void CorrectClaimAmountResult_V6(Guid requestID, int patientActorID, decimal amount)
+        {
+            using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+            {
+                facade.LoginInfo = LoginInfo;
+
+				facade.CorrectClaimAmountResult_V6(requestID, patientActorID, amount);
+            }
+        }
+
+		public DataSet GetSePreDefDentalContractByBusinessID_V6(int businessID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetSePreDefDentalContractByBusinessID_V6(businessID);
+			}
+		}
+
+		public DataSet GetDentalExaminationById_V6(int ExaminationID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetDentalExaminationById_V6(ExaminationID);
+			}
+		}
+
+		public DataSet ProcessDentalCareContractResponses_V6(int businessID, string clinicID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.ProcessDentalCareContractResponses_V6(businessID, clinicID);
+			}
+		}
+
+		/// <summary>
+		/// This overload adds requestID. The two-argument version passes only businessID and
+		/// clinicID.
+		/// </summary>
+		public DataSet ProcessClaimResponses_V6(int businessID, string clinicID, Guid requestID)
+		{
+				using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+				{
+						facade.LoginInfo = LoginInfo;
+
+						return facade.ProcessClaimResponses_V6(businessID, clinicID, requestID);
+				}
+		}
+
+		public DataSet ProcessClaimResponses_V6(int businessID, string clinicID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.ProcessClaimResponses_V6(businessID, clinicID);
+			}
+		}
+
+		/// <summary>
+		/// onlyNonSubmitted narrows the count in the facade. The value is returned without
+		/// adjustment.
+		/// </summary>
+		public int CountPreviousClaims_V6(int ClinicID, string PatientID, DateTime date, bool onlyNonSubmitted)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.CountPreviousClaims_V6(ClinicID, PatientID, date, onlyNonSubmitted);
+			}
+		}
+
+		public DataSet GetNewClaimMessageByRecordID_V6(List<int> recordID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetNewClaimMessageByRecordID_V6(recordID);
+			}
+		}
+
+		public DataSet GetClaimMessageByRecordID_V6(List<int> recordID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetClaimMessageByRecordID_V6(recordID);
+			}
+		}
+
+		public DataSet GetClaimMessageByID_V6(int id)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetClaimMessageByID_V6(id);
+			}
+		}
+
+		public DataSet GetPaymentSpecificationByMessageID_V6(int messageID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetPaymentSpecificationByMessageID_V6(messageID);
+			}
+		}
+
+		public DataSet GetPaymentSpecificationByRequestID_V6(Guid requestID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetPaymentSpecificationByRequestID_V6(requestID);
+			}
+		}
+
+		/// <summary>
+		/// includeInactiveContracts defaults to false, so callers that leave it out get only what
+		/// the facade returns for that setting.
+		/// </summary>
+		public DataSet GetSubscriptionInfoByClinicID_V6(string clinicID, int fkActorID, bool includeTreated, bool includeInactiveContracts = false)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetSubscriptionInfoByClinicID_V6(clinicID, fkActorID, includeTreated, includeInactiveContracts);
+			}
+		}
+
+		public DataSet GetClaimMessageInfoByClinicID_V6(string clinicID, int fkActorID, bool includeTreated)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetClaimMessageInfoByClinicID_V6(clinicID, fkActorID, includeTreated);
+			}
+		}
+
+		public DataSet GetClaimMessageByClinicID_V6(string clinicID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.GetClaimMessageByClinicID_V6(clinicID);
+			}
+		}
+
+		/// <summary>
+		/// The caller's DataSet goes in, and the DataSet the facade returns comes back. That may be
+		/// a different instance from the one passed in.
+		/// </summary>
+		public DataSet UpdateSePreDefDentalContract_V6(DataSet updatedDataSet)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.UpdateSePreDefDentalContract_V6(updatedDataSet);
+			}
+		}
+
+		/// <summary>
+		/// The boolean result comes from the facade and is not checked here.
+		/// </summary>
+		public bool ResetSeClaimMessageTreated_V6(int seFKResponseID, int faktID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.ResetSeClaimMessageTreated_V6(seFKResponseID, faktID);
+			}
+		}
+
+		public DataSet TandenGetPaymentSpecificationResponse_V6(int businessID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.TandenGetPaymentSpecificationResponse_V6(businessID);
+			}
+		}
+
+		public DataSet TandenGetSubscriptionDentalcareResponse_V6(int businessID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.TandenGetSubscriptionDentalcareResponse_V6(businessID);
+			}
+		}
+
+		public DataSet TandenGetErrorResponse_V6(int businessID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.TandenGetErrorResponse_V6(businessID);
+			}
+		}
+
+		public DataSet TandenGetTestRoundTripResponse_V6(int businessID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.TandenGetTestRoundTripResponse_V6(businessID);
+			}
+		}
+
+		public DataSet TandenGetPreAssessmentSTBResponse_V6(int businessID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.TandenGetPreAssessmentSTBResponse_V6(businessID);
+			}
+		}
+
+		public System.Data.DataSet TandenGetPreAssessmentClaimResponse_V6(int businessID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.TandenGetPreAssessmentClaimResponse_V6(businessID);
+			}
+		}
+
+		/// <summary>
+		/// Like the other response getters below, this is keyed only by businessID and returns
+		/// whatever DataSet the facade builds.
+		/// </summary>
+		public DataSet TandenGetSubmitClaimResponse_V6(int businessID)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				return facade.TandenGetSubmitClaimResponse_V6(businessID);
+			}
+		}
+
+		/// <summary>
+		/// This overload differs from the int-returning one only in saveToDB, which the facade
+		/// receives as given. It returns an FKResponseResultType instead of an int.
+		/// </summary>
+		public OPUS.Main.FKResponseResultType TandenGetMessage_V6(int businessID,
+																   string organizationNo,
+																   string clinicID,
+																   Guid requestID,
+																   bool saveToDB)
+		{
+				using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+				{
+						facade.LoginInfo = LoginInfo;
+
+						string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+
+						return facade.TandenGetMessage_V6(_personalIdentityNumber, businessID, organizationNo, clinicID, requestID, saveToDB);
+				}
+		}
+
+		/// <summary>
+		/// Only the actor list and alwaysCheck come from the caller. The active business supplies
+		/// the actor ID, clinic number and main organization number.
+		/// </summary>
+		public virtual void TandenCheckPatients_V6(List<int> actors, bool alwaysCheck)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+				// The active business is cast three ways: MainActor, Actor and BusinessBase. If it
+				// is not a MainActor, this cast throws InvalidCastException before the facade is
+				// called.
+				string _mainOrgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
+				// The same object is cast to Actor for its ActorID, so it must satisfy all three
+				// types at once.
+				int _activeID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
+				string _clinicNo = ((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo;
+				// The argument order here is actors, actor ID, clinic, identity number,
+				// organization, flag. It differs from the order in which the values are read, so
+				// keep the positions if this call changes.
+				facade.TandenCheckPatients_V6(actors, _activeID, _clinicNo, _personalIdentityNumber, _mainOrgNo, alwaysCheck);
+			}
+		}
+
+		/// <summary>
+		/// The caller passes the business, organization, clinic and request; the user's personal
+		/// identity number is always taken from the active user instead. The int result is returned
+		/// unchanged.
+		/// </summary>
+		public int TandenGetMessage_V6(int businessID,
+									   string organizationNo,
+									   string clinicID,
+									   Guid requestID)
+		{
+			// The using block disposes the facade even when the facade call throws. Its exception
+			// reaches the caller unchanged.
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				// LoginInfo must be set before the facade is called, because the facade gets the
+				// caller's login only through this property.
+				facade.LoginInfo = LoginInfo;
+
+				// The identity number comes from the logged-in user, never from a parameter, so a
+				// caller cannot submit on behalf of another person.
+				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+
+				return facade.TandenGetMessage_V6(_personalIdentityNumber, businessID, organizationNo, clinicID, requestID);
+			}
+		}
 	}
 }

@@ -1,5 +1,4 @@
-// Moved unchanged out of DentalWebService.4.cs: members that wait for the FK Tanden V5-V8 schema types
-// (OPUS.DataAccess.Dental.TandenV5..V8, not yet in 022) or for 019 Dental facade members still left out (Dental.N.Tanden.Waits.cs).
+// Members of DentalWebService moved unchanged out of WebService/DentalWebService.4.cs: they pass FK Tanden types or call 019 Dental members that still wait (see the project file).
 using System;
 using System.Data;
 using System.Web;
@@ -20,37 +19,25 @@ namespace OPUS.WebService
 {
     public partial class DentalWebService : BaseServer
     {
-        public System.Data.DataSet ProcessClaimResponses_V3(int businessID, string clinicID, System.Guid requestID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
-        }
-
         /// <summary>
-        /// Without a requestID, all pending claim responses for the clinic are processed. The
-        /// overload below limits processing to one request.
+        /// A test call only. The returned Guid can be used to fetch the test round-trip response.
         /// </summary>
-        public System.Data.DataSet ProcessClaimResponses_V3(int businessID, string clinicID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.ProcessClaimResponses_V3(businessID, clinicID);
-        }
-
-        public System.Data.DataSet TandenGetTestRoundTripResponse_V3(int businessID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.TandenGetTestRoundTripResponse_V3(businessID);
-        }
-
-        public int TandenGetMessage_V3(int businessID, string organizationNo, string clinicID, System.Guid requestID)
+        public System.Guid TandenTestRoundTrip_V3(int businessID, string organizationNo, string clinicID, string dentistID)
         {
             OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
             dental.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return dental.TandenGetMessage_V3(personalIdentityNumber, businessID, organizationNo, clinicID, requestID);
+
+            return dental.TandenTestRoundTrip_V3(personalIdentityNumber, businessID, organizationNo, clinicID, dentistID);
+        }
+
+        public System.Guid TandenTestConnectivity_V3(int businessID, string organizationNo)
+        {
+            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return dental.TandenTestConnectivity_V3(personalIdentityNumber, businessID, organizationNo);
         }
 
         /// <summary>
@@ -65,25 +52,19 @@ namespace OPUS.WebService
             return dental.TandenGetMessage_V3(personalIdentityNumber, businessID, organizationNo, clinicID);
         }
 
-        public System.Guid TandenTestConnectivity_V3(int businessID, string organizationNo)
+        public int TandenGetMessage_V3(int businessID, string organizationNo, string clinicID, System.Guid requestID)
         {
             OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
             dental.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-
-            return dental.TandenTestConnectivity_V3(personalIdentityNumber, businessID, organizationNo);
+            return dental.TandenGetMessage_V3(personalIdentityNumber, businessID, organizationNo, clinicID, requestID);
         }
 
-        /// <summary>
-        /// A test call only. The returned Guid can be used to fetch the test round-trip response.
-        /// </summary>
-        public System.Guid TandenTestRoundTrip_V3(int businessID, string organizationNo, string clinicID, string dentistID)
+        public System.Data.DataSet ProcessClaimResponses_V3(int businessID, string clinicID, System.Guid requestID)
         {
             OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
             dental.LoginInfo = LoginInfo;
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-
-            return dental.TandenTestRoundTrip_V3(personalIdentityNumber, businessID, organizationNo, clinicID, dentistID);
+            return dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
         }
     }
 }

@@ -1,5 +1,4 @@
-// Moved unchanged out of DentalWebService.4.asmx.Tanden.cs: members that wait for the FK Tanden V5-V8 schema types
-// (OPUS.DataAccess.Dental.TandenV5..V8, not yet in 022) or for 019 Dental facade members still left out (Dental.N.Tanden.Waits.cs).
+// Members of DentalWebService moved unchanged out of WebService/DentalWebService.4.asmx.Tanden.cs: they pass FK Tanden types or call 019 Dental members that still wait (see the project file).
 using System;
 using System.Data;
 using System.Collections.Generic;
@@ -15,11 +14,12 @@ namespace OPUS.WebService
 {
     public partial class DentalWebService : BaseServer
     {
-        public DataSet TandenSaveClaimRequest(DataSet dsToValidate, ValidateClaimResponseType claimResponseType)
+        public ValidateClaimResponseType TandenValidateClaimRequest(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, FKClaimMode claimMode)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
-            return d.TandenSaveClaimRequest(dsToValidate, claimResponseType);
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return d.TandenValidateClaimRequest(personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, claimMode);
         }
 
         public DataSet TandenSaveClaimRequest(DataSet dsToValidate, ValidateClaimResponseType claimResponseType, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, decimal atbAmount, bool preassessment)
@@ -29,186 +29,43 @@ namespace OPUS.WebService
             return d.TandenSaveClaimRequest(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment);
         }
 
-        public ValidateClaimResponseType TandenValidateClaimRequest(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, FKClaimMode claimMode)
+        public DataSet TandenSaveClaimRequest(DataSet dsToValidate, ValidateClaimResponseType claimResponseType)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.TandenSaveClaimRequest(dsToValidate, claimResponseType);
+        }
+
+        public virtual DataSet TandenCheckPatients(int businessID, string orgNo, DataSet ds, string tableName, string columnNamePatientActorID, string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenValidateClaimRequest(personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, claimMode);
+            return d.TandenCheckPatients(personalIdentityNumber, businessID, orgNo, ds, tableName, columnNamePatientActorID, columnNameCountry, columnNameDisplayedPersonalNo, columnNameEuCertificate, columnNamePassportNo);
         }
 
-        public DataSet GetSubscriptionInfoByClinicID(string clinicID, int fkActorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSubscriptionInfoByClinicID(clinicID, fkActorID);
-        }        
-
-        public DataSet GetClaimMessageInfoByClinicID(string clinicID, int fkActorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetClaimMessageInfoByClinicID(clinicID, fkActorID);
-        }
-
-        public DataSet GetClaimMessageByClinicID(string clinicID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetClaimMessageByClinicID(clinicID);
-        }
-
-        public DataSet GetSeFKPatientByActors(DataSet ds, string PatientTableName, string patientPK)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
-        }
-
-        public DataSet GetSeFKATBByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeFKATBByActorID(actorID);
-        }
-
-        public DataSet GetSeDentalCareContractByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeDentalCareContractByActorID(actorID);
-        }
-
-        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetExtendedSeFKInfoByActorID(actorID);
-        }
-
-        public DataSet GetSeFKPatientByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeFKPatientByActorID(actorID);
-        }
-
-        public DataSet GetSeFKResponseMessageByID(int messageID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeFKResponseMessageByID(messageID);
-        }
-
-        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.UpdateSePreDefDentalContract(updatedDataSet);
-        }
-
-        public bool ResetSeClaimMessageTreated(int seFKResponseID, int faktID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.ResetSeClaimMessageTreated(seFKResponseID, faktID);
-        }
-
-        public DataSet TandenGetPaymentSpecificationResponse(int businessID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.TandenGetPaymentSpecificationResponse(businessID);
-        }
-
-        public DataSet TandenGetSubscriptionDentalcareResponse(int businessID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.TandenGetSubscriptionDentalcareResponse(businessID);
-        }
-
-        public DataSet TandenGetErrorResponse(int businessID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.TandenGetErrorResponse(businessID);
-        }
-
-        public DataSet TandenGetTestRoundTripResponse(int businessID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.TandenGetTestRoundTripResponse(businessID);
-        }
-
-        public DataSet TandenGetPreAssessmentClaimResponse(int businessID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.TandenGetPreAssessmentClaimResponse(businessID);
-        }
-
-        public DataSet TandenGetSubmitClaimResponse(int businessID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.TandenGetSubmitClaimResponse(businessID);
-        }
-
-        public int TandenGetMessage(int businessID, string organizationNo, string clinicID)
+        public DataSet TandenCheckPatient(int businessID, string orgNo, int patientActorID, string displayedPersonalNo, string country, string euCertificate, string passportNo, bool override24)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenGetMessage(personalIdentityNumber, businessID, organizationNo, clinicID);
+            return d.TandenCheckPatient(personalIdentityNumber, businessID, orgNo, patientActorID, displayedPersonalNo, country, euCertificate, passportNo, override24);
         }
 
-        public Guid TandenTestConnectivity(int businessID, string organizationNo)
+        public DataSet TandenRegisterPatient(int businessID, string orgNo, string country, int actorID, string surname, string name, DateTime birthdate, string displayedPersonalNo, string euCertficate, string passportNo)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenTestConnectivity(personalIdentityNumber, businessID, organizationNo);
+            return d.TandenRegisterPatient(businessID, personalIdentityNumber, orgNo, country, actorID, surname, name, birthdate, displayedPersonalNo, euCertficate, passportNo);
         }
 
-        public Guid TandenTestRoundTrip(int businessID, string organizationNo, string clinicID, string dentistID)
+        public Guid TandenPreAssessmentClaimRequest(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenTestRoundTrip(personalIdentityNumber, businessID, organizationNo, clinicID, dentistID);
-        }
-
-        public DataSet TandenSubmitAndSaveClaimRequest(int businessID, string organizationNumber, int currentRow, DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenSubmitAndSaveClaimRequest(personalIdentityNumber, businessID, organizationNumber, currentRow, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
-        }
-
-        public DataSet TandenValidateAndSaveClaimRequest(int businessID, string organizationNumber, DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenValidateAndSaveClaimRequest(personalIdentityNumber, businessID, organizationNumber, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, claimMode, atbAmount, preassessment);
-        }
-
-        public DataSet TandenSaveDentalCareContract(DataSet dsToSave)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.TandenSaveDentalCareContract(dsToSave);
-        }
-
-        public Guid TandenUpdateSubscription(int businessID, string organizationNumber, ref DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo, string clinicID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenUpdateSubscription(personalIdentityNumber, businessID, organizationNumber, ref ds, country, displayedPersonalNo, euCertificate, passportNo, clinicID);
+            return d.TandenPreAssessmentClaimRequest(personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
         }
 
         public Guid TandenSubmitDentalCareContract(DataRow contractRow, List<string> diagnosisList)
@@ -220,36 +77,150 @@ namespace OPUS.WebService
             return d.TandenSubmitDentalCareContract(contractRow, diagnosisList, personalIdentityNumber, clinicID);
         }
 
-        public Guid TandenPreAssessmentClaimRequest(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        public Guid TandenUpdateSubscription(int businessID, string organizationNumber, ref DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo, string clinicID)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenPreAssessmentClaimRequest(personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
+            return d.TandenUpdateSubscription(personalIdentityNumber, businessID, organizationNumber, ref ds, country, displayedPersonalNo, euCertificate, passportNo, clinicID);
         }
 
-        public DataSet TandenRegisterPatient(int businessID, string orgNo, string country, int actorID, string surname, string name, DateTime birthdate, string displayedPersonalNo, string euCertficate, string passportNo)
+        public DataSet TandenValidateAndSaveClaimRequest(int businessID, string organizationNumber, DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenRegisterPatient(businessID, personalIdentityNumber, orgNo, country, actorID, surname, name, birthdate, displayedPersonalNo, euCertficate, passportNo);
+            return d.TandenValidateAndSaveClaimRequest(personalIdentityNumber, businessID, organizationNumber, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, claimMode, atbAmount, preassessment);
         }
 
-        public DataSet TandenCheckPatient(int businessID, string orgNo, int patientActorID, string displayedPersonalNo, string country, string euCertificate, string passportNo, bool override24)
+        public DataSet TandenSubmitAndSaveClaimRequest(int businessID, string organizationNumber, int currentRow, DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenCheckPatient(personalIdentityNumber, businessID, orgNo, patientActorID, displayedPersonalNo, country, euCertificate, passportNo, override24);
+            return d.TandenSubmitAndSaveClaimRequest(personalIdentityNumber, businessID, organizationNumber, currentRow, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
         }
 
-        public virtual DataSet TandenCheckPatients(int businessID, string orgNo, DataSet ds, string tableName, string columnNamePatientActorID, string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
+        public Guid TandenTestRoundTrip(int businessID, string organizationNo, string clinicID, string dentistID)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenCheckPatients(personalIdentityNumber, businessID, orgNo, ds, tableName, columnNamePatientActorID, columnNameCountry, columnNameDisplayedPersonalNo, columnNameEuCertificate, columnNamePassportNo);
+            return d.TandenTestRoundTrip(personalIdentityNumber, businessID, organizationNo, clinicID, dentistID);
+        }
+
+        public Guid TandenTestConnectivity(int businessID, string organizationNo)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return d.TandenTestConnectivity(personalIdentityNumber, businessID, organizationNo);
+        }
+
+        public int TandenGetMessage(int businessID, string organizationNo, string clinicID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return d.TandenGetMessage(personalIdentityNumber, businessID, organizationNo, clinicID);
+        }
+
+        public DataSet TandenGetSubmitClaimResponse(int businessID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.TandenGetSubmitClaimResponse(businessID);
+        }
+
+        public DataSet TandenGetPreAssessmentClaimResponse(int businessID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.TandenGetPreAssessmentClaimResponse(businessID);
+        }
+
+        public DataSet TandenGetTestRoundTripResponse(int businessID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.TandenGetTestRoundTripResponse(businessID);
+        }
+
+        public DataSet TandenGetErrorResponse(int businessID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.TandenGetErrorResponse(businessID);
+        }
+
+        public DataSet TandenGetSubscriptionDentalcareResponse(int businessID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.TandenGetSubscriptionDentalcareResponse(businessID);
+        }
+
+        public DataSet TandenGetPaymentSpecificationResponse(int businessID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.TandenGetPaymentSpecificationResponse(businessID);
+        }
+
+        public bool ResetSeClaimMessageTreated(int seFKResponseID, int faktID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.ResetSeClaimMessageTreated(seFKResponseID, faktID);
+        }
+
+        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.UpdateSePreDefDentalContract(updatedDataSet);
+        }
+
+        public DataSet GetSeFKResponseMessageByID(int messageID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeFKResponseMessageByID(messageID);
+        }
+
+        public DataSet GetSeFKPatientByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeFKPatientByActorID(actorID);
+        }
+
+        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetExtendedSeFKInfoByActorID(actorID);
+        }
+
+        public DataSet GetSeDentalCareContractByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeDentalCareContractByActorID(actorID);
+        }
+
+        public DataSet GetSeFKATBByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeFKATBByActorID(actorID);
+        }
+
+        public DataSet GetSeFKPatientByActors(DataSet ds, string PatientTableName, string patientPK)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeFKPatientByActors(ds, PatientTableName, patientPK);
         }
     }
 }

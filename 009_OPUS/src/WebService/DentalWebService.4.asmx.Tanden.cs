@@ -26,5 +26,60 @@ namespace OPUS.WebService
             return d.TandenReverseAndSaveClaimRequest(personalIdentityNumber, businessID, organizationNumber, dsToReverse, ref sqlCon, ref trans);
         }
 
+
+
+
+        public DataSet GetSubscriptionInfoByClinicID(string clinicID, int fkActorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSubscriptionInfoByClinicID(clinicID, fkActorID);
+        }        
+
+        public DataSet GetClaimMessageInfoByClinicID(string clinicID, int fkActorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetClaimMessageInfoByClinicID(clinicID, fkActorID);
+        }
+
+        public DataSet GetClaimMessageByClinicID(string clinicID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetClaimMessageByClinicID(clinicID);
+        }
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+
+        public DataSet TandenSaveDentalCareContract(DataSet dsToSave)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.TandenSaveDentalCareContract(dsToSave);
+        }
+
+
+
+
+
+
     }
 }

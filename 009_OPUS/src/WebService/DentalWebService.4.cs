@@ -588,5 +588,27 @@ namespace OPUS.WebService
             dental.LoginInfo = LoginInfo;
             return dental.ProcessDentalCareContractResponses_V3(businessID, clinicID);
         }
+
+        /// <summary>
+        /// Without a requestID, all pending claim responses for the clinic are processed. The
+        /// overload below limits processing to one request.
+        /// </summary>
+        public System.Data.DataSet ProcessClaimResponses_V3(int businessID, string clinicID)
+        {
+            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.ProcessClaimResponses_V3(businessID, clinicID);
+        }
+
+        public System.Data.DataSet TandenGetTestRoundTripResponse_V3(int businessID)
+        {
+            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.TandenGetTestRoundTripResponse_V3(businessID);
+        }
+
+
+
+
     }
 }

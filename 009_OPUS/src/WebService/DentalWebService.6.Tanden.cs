@@ -125,5 +125,83 @@ namespace OPUS.WebService
             dental.LoginInfo = LoginInfo;
             return dental.UpdateIsClaimMessage(dsToUpdate);
         }
+        /// <summary>
+        /// Meant to be called after a care contract's end date has changed, so dependent data
+        /// follows the new date.
+        /// </summary>
+        public void UpdateAfterChangedEndDateOfDentalCareContract_V4(int actorID, int seDentalCareContractId, DateTime endDate)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            dental.UpdateAfterChangedEndDateOfDentalCareContract_V4(actorID, seDentalCareContractId, endDate);
+        }
+
+
+        /// <summary>
+        /// The returned DataSet comes from the facade, so callers should use it instead of the one
+        /// they passed in.
+        /// </summary>
+        public System.Data.DataSet InsertDentalExaminationFI(System.Data.DataSet dataSetToUse)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.InsertDentalExaminationFI(dataSetToUse);
+        }
+
+        public System.Data.DataSet GetDentalExaminationFIById(int ExaminationID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.GetDentalExaminationFIById(ExaminationID);
+        }
+
+        public System.Data.DataSet GetDentalExaminationById(Int32 ExaminationID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.GetDentalExaminationById(ExaminationID);
+        }
+
+
+
+        public System.Data.DataSet GetTreatmentPeriodStart(Int32 actorID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.GetTreatmentPeriodStart(actorID);
+        }
+
+        /// <summary>
+        /// onlyNonSubmitted limits the count to claims that have not been sent yet.
+        /// </summary>
+        public int CountPreviousClaims(int ClinicID, string PatientID, DateTime date, bool onlyNonSubmitted)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.CountPreviousClaims(ClinicID, PatientID, date, onlyNonSubmitted);
+        }
+
+        public System.Data.DataSet GetNewClaimMessageByRecordID(List<int> recordID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.GetNewClaimMessageByRecordID(recordID);
+        }
+
+        public System.Data.DataSet GetClaimMessageByRecordID(List<int> recordID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.GetClaimMessageByRecordID(recordID);
+        }
+
+        public System.Data.DataSet GetClaimMessageByID(int id)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.GetClaimMessageByID(id);
+        }
+
+
     }
 }

@@ -233,5 +233,261 @@ namespace OPUS.WebService
         }
         #endregion V4
         #endregion
+        [System.Web.Services.WebMethod]
+        public DataSet GetSeDentalCareContractByIdAndMessageRequestId_V4(int seDentalCareContractId, Guid messageGuid)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetSeDentalCareContractByIdAndMessageRequestId_V4(seDentalCareContractId, messageGuid);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetSeDentalCareContractByID_V4(int ID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetSeDentalCareContractByID_V4(ID);
+        }
+
+
+
+
+
+
+
+
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetDentalConractInfoByID_V4(int fkActorID, List<string> ID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetDentalConractInfoByID_V4(fkActorID, ID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetClaimInvoiceInfoByID_V4(int fkActorID, List<string> claims)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetClaimInvoiceInfoByID_V4(fkActorID, claims);
+        }
+
+        [System.Web.Services.WebMethod]
+        public int GetFaktIDByFKResponseMessageID_V4(int SeFKResponseMessageID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetFaktIDByFKResponseMessageID_V4(SeFKResponseMessageID);
+        }
+
+
+
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetSeFKPatientByActors_V4(DataSet ds, string PatientTableName, string patientPK)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetSeFKPatientByActors_V4(ds, PatientTableName, patientPK);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetSeFKATBByActorID_V4(int actorID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetSeFKATBByActorID_V4(actorID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetSeDentalCareContractByActorID_V4(int actorID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetSeDentalCareContractByActorID_V4(actorID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetSeFKPatientByActorID_V4(int actorID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetSeFKPatientByActorID_V4(actorID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetSeFKResponseMessageByID_V4(int messageID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetSeFKResponseMessageByID_V4(messageID);
+        }
+
+
+        [System.Web.Services.WebMethod]
+        public virtual void TandenCheckPatients_V4(List<int> actors, bool alwaysCheck)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            string orgno = ((OData.Main.MainActor)OpusGlobal.Instance().ActiveBusiness).OrgNo;
+
+            int businessID = ((OPUS.Data.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+
+            service.TandenCheckPatients_V4(actors, businessID, personalIdentityNumber, orgno, alwaysCheck);
+        }
+
+
+
+
+
+
+        [System.Web.Services.WebMethod]
+        public void TandenCreateSeTVR2008HighCostRecord_V4(int employeeLicenseID, int businessLicenseID, int customerID, int userID, DateTime dtmCreateDate, DateTime dtmReferenceDate, string recordText, string state, decimal amount, int codeX)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            service.TandenCreateSeTVR2008HighCostRecord_V4(employeeLicenseID, businessLicenseID, customerID, userID, dtmCreateDate, dtmReferenceDate, recordText, state, amount, codeX);
+        }
+
+        [System.Web.Services.WebMethod]
+        public void TandenCreateSeTVR2008StartTreatmentRecord_V4(int employeeLicenseID, int businessLicenseID, int customerID, int userID, DateTime dtmStartTreatmentDate, string recordText, int codeX)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            service.TandenCreateSeTVR2008StartTreatmentRecord_V4(employeeLicenseID, businessLicenseID, customerID, userID, dtmStartTreatmentDate, recordText, codeX);
+        }
+
+
+
+
+
+
+        [System.Web.Services.WebMethod]
+        public void SaveHandledFKResponseMessages_V4(ref SqlConnection sqlConn, ref SqlTransaction sqlTransaction, List<Guid> requestID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            service.SaveHandledFKResponseMessages_V4(ref sqlConn, ref sqlTransaction, requestID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public bool UpdateClaimIDBySeClaimMessageID_V4(int SeClaimMessageID, string newClaimID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.UpdateClaimIDBySeClaimMessageID_V4(SeClaimMessageID, newClaimID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public bool SetPatient100ByJournalID_V4(List<int> ID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.SetPatient100ByJournalID_V4(ID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public bool DeleteDentalContractMesssageByID_V4(int SeDentalCareContractMessageID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.DeleteDentalContractMesssageByID_V4(SeDentalCareContractMessageID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public bool DeletePaymentSpecificationByID_V4(int SeFkResponseMessageID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.DeletePaymentSpecificationByID_V4(SeFkResponseMessageID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public void UpdateSeClaimMessageCorrection_V4(ref SqlConnection sqlConn, ref SqlTransaction sqlTransaction, int seClaimMessageID, bool correctionAuto, decimal correctionAmount, int correctionPATDR_ID, int correctionFKDR_ID, short correctionType, bool setTreated)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            service.UpdateSeClaimMessageCorrection_V4(ref sqlConn, ref sqlTransaction, seClaimMessageID, correctionAuto, correctionAmount, correctionPATDR_ID, correctionFKDR_ID, correctionType, setTreated);  
+        }
+
+        [System.Web.Services.WebMethod]
+        public void updateSeDentalCareContractMessage_V4(ref SqlConnection sqlConn, ref SqlTransaction sqlTransaction, DataSet updatedDataSet)
+        {
+            var service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            service.UpdateSeDentalCareContractMessage_V4(ref sqlConn, ref sqlTransaction, updatedDataSet);
+        }
+
+        [System.Web.Services.WebMethod]
+        public void updateSeClaimMessage_V4(ref SqlConnection sqlConn, ref SqlTransaction sqlTransaction, DataSet updatedDataSet, bool resetTreatments)
+        {
+            var service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            service.UpdateSeClaimMessage_V4(ref sqlConn, ref sqlTransaction, updatedDataSet, resetTreatments);
+        }
+
+        [System.Web.Services.WebMethod]
+        public void UpdateSeContractMessageTreated_V4(ref SqlConnection sqlConn, ref SqlTransaction sqlTransaction, List<int> idToUpdate)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            service.UpdateSeContractMessageTreated_V4(ref sqlConn, ref sqlTransaction, idToUpdate);
+        }
+
+        [System.Web.Services.WebMethod]
+        public void UpdateSeClaimMessageTreated_V4(ref SqlConnection sqlConn, ref SqlTransaction sqlTransaction, DataSet updatedDataSet)
+        {
+           OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            service.UpdateSeClaimMessageTreated_V4(ref sqlConn, ref sqlTransaction, updatedDataSet);
+        }
+
+        [System.Web.Services.WebMethod]
+        public void UpdateSeClaimMessageActive_V4(ref SqlConnection sqlConn, ref SqlTransaction sqlTransaction, int seClaimMessageID, bool active)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            service.UpdateSeClaimMessageActive_V4(ref sqlConn, ref sqlTransaction, seClaimMessageID, active);
+        
+        }
+
+        [System.Web.Services.WebMethod]
+        public void UpdateSeFkPatientActorRecordMessage_V4(int patientID, Main.RecordMessageType recordMessageStartTreatment, Main.RecordMessageType recordMessageHighCost)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            service.UpdateSeFkPatientActorRecordMessage_V4(patientID, recordMessageStartTreatment, recordMessageHighCost);
+        }       
     }
 }
