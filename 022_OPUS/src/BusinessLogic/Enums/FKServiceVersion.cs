@@ -10,6 +10,15 @@ namespace OPUS.BusinessLogic.Enums
         VersionFKInterface2b_2 = 5,
         VersionFKInterface2b_3 = 6,
         VersionFKInterface2b_5 = 7,
-        VersionFKInterface2b_8 = 8
+        VersionFKInterface2b_8 = 8,
+        // V1..V7: the same versions under the names of the 006/032 screens, which call the web methods
+        // numbered one higher (V1 -> _V2 ... V7 -> _V8), as VersionFKInterface2ab_1 (-> _V2) ... 2b_8 (-> _V8) do
+        V1 = VersionFKInterface2ab_1,
+        V2 = VersionFKInterface2ab_2,
+        V3 = VersionFKInterface2b_1,
+        V4 = VersionFKInterface2b_2,
+        V5 = VersionFKInterface2b_3,
+        V6 = VersionFKInterface2b_5,
+        V7 = VersionFKInterface2b_8
     }
 }
