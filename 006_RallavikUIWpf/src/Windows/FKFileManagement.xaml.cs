@@ -38,6 +38,7 @@ using Image=System.Windows.Controls.Image;
 using TextBox=System.Windows.Controls.TextBox;
 using UserControl=System.Windows.Controls.UserControl;
 using Window=System.Windows.Window;
+using Facade=OPUS.BusinessLogic.Facade;
 using System.Security.Cryptography;
 using OpenFileDialog=Microsoft.Win32.OpenFileDialog;
 
@@ -1120,7 +1121,7 @@ namespace Rallavik.UI.Wpf.Windows
             {
                 if (UserMessage.ShowQuestion(Rallavik.UI.Wpf.Properties.Resources.
                                                  frmFKFileManagement_SaveChangesQuestion) ==
-                    DialogResult.Yes)
+                    System.Windows.Forms.DialogResult.Yes)
                 {
                     SaveChanges();
                 }
