@@ -45,5 +45,29 @@ namespace Rallavik.UI.Wpf.Tests
             Assert.Equal(new[] { 0, 0, 0 }, new[] { enterprise, business, employee });
             Assert.Equal("", scope.SearchString());
         }
+
+        [Fact]
+        public void A_school_imported_from_PRIVILIX_filters_by_its_district_area_and_birth_years_span_whole_years()
+        {
+            var place = new MunicipalityCodeSchoolBaseViewModel { SelectedMunicipalityCode = new CboItemOpus(301, "Oslo") };
+            int municipality = -1, school = -1;
+            string area = null;
+
+            place.SelectedSchool = new CboItemOpus(12, "Imported school", "0301-04");
+            place.GetIds(ref municipality, ref school, ref area);
+            Assert.Equal(new object[] { 301, 0, "0301-04" }, new object[] { municipality, school, area });
+
+            place.SelectedSchool = new CboItemOpus(12, "Own school");
+            place.GetIds(ref municipality, ref school, ref area);
+            Assert.Equal(new object[] { 301, 12, "" }, new object[] { municipality, school, area });
+
+            var years = new BirthYearFromToBaseViewModel { SelectedYearFrom = 2010, SelectedYearTo = 2012 };
+            DateTime from = DateTime.MinValue, to = DateTime.MinValue;
+            years.GetDateIntervall(ref from, ref to);
+            Assert.Equal(DateTime.MinValue, from);                    // unchecked: the query leaves birth dates out
+            years.BirthYearChecked = true;
+            years.GetDateIntervall(ref from, ref to);
+            Assert.Equal(new[] { new DateTime(2010, 1, 1), new DateTime(2012, 12, 31) }, new[] { from, to });
+        }
     }
 }

@@ -145,7 +145,7 @@ namespace OPUS.BusinessLogic.Controllers
         /// Returns the most recent code in 4200 to 4204 on or before Date as an offset from 0 to 4,
         /// or 0 when none is found. This means "none" and code 4200 give the same result.
         /// </summary>
-        public int GetCPITN(int PID, DateTime Date)
+        public virtual int GetCPITN(int PID, DateTime Date)
         {
             List<SqlParameter> sqlParameterList = new List<SqlParameter>() {
                 new SqlParameter("@PID", PID),
@@ -173,7 +173,7 @@ namespace OPUS.BusinessLogic.Controllers
         /// Works like GetCPITN but over codes 4250 to 4254. For example, 4252 returns 2, and no
         /// match returns 0.
         /// </summary>
-        public int GetAlveolarBenforlust(int PID, DateTime Date)
+        public virtual int GetAlveolarBenforlust(int PID, DateTime Date)
         {
             List<SqlParameter> sqlParameterList = new List<SqlParameter>() {
                 new SqlParameter("@PID", PID),
@@ -194,6 +194,40 @@ namespace OPUS.BusinessLogic.Controllers
                 return 0;
 
             return int.Parse(ds.Tables[0].Rows[0]["Kode"].ToString()) - 4250;
+        }
+
+        /// <summary>
+        /// Written from 006's PerioStatisticsRow: per tooth the latest status code on or before Date (the codes and ranking
+        /// of 007's DBPerio.GetToothStatus), whether the tooth has an implant registration (20950, 28200) by then, and
+        /// whether it has a missing or extraction registration (10300, 28000) before that day (DBPerio.ToothCheckExistenceOfRegistration,
+        /// BPerios.SetStatusMissingOrExtracted: a tooth extracted on the examination day was still there to be probed).
+        /// </summary>
+        public virtual DataSet GetToothStatus(int PID, DateTime Date)
+        {
+            List<SqlParameter> sqlParameterList = new List<SqlParameter>() {
+                new SqlParameter("@PID", PID),
+                new SqlParameter("@Day", Date.Date),
+                new SqlParameter("@Date", Date.Date.AddDays(1))
+            };
+
+            StringBuilder sqlCmd = new StringBuilder();
+            sqlCmd.Append("SELECT Tann, Kode, \n");
+            sqlCmd.Append("       CASE WHEN EXISTS (SELECT ID FROM Journal J WHERE J.PID = @PID AND J.Tann = a.Tann AND J.Kode IN ( 20950, 28200 ) \n");
+            sqlCmd.Append("                         AND J.Status <> 'P' AND (J.BehDato < @Date OR (J.BehDato IS NULL AND J.Dato < @Date))) \n");
+            sqlCmd.Append("            THEN 1 ELSE 0 END AS HasImplant, \n");
+            sqlCmd.Append("       CASE WHEN EXISTS (SELECT ID FROM Journal J WHERE J.PID = @PID AND J.Tann = a.Tann AND J.Kode IN ( 10300, 28000 ) \n");
+            sqlCmd.Append("                         AND J.Status <> 'P' AND (J.BehDato < @Day OR (J.BehDato IS NULL AND J.Dato < @Day))) \n");
+            sqlCmd.Append("            THEN 1 ELSE 0 END AS MissingBefore \n");
+            sqlCmd.Append("FROM   (SELECT Tann, Kode, ROW_NUMBER() OVER (PARTITION BY Tann ORDER BY Dato DESC) AS rk \n");
+            sqlCmd.Append("        FROM   Journal \n");
+            sqlCmd.Append("        WHERE  PID = @PID \n");
+            sqlCmd.Append("               AND Kode IN ( 20950, 28000, 28200, 10300, 10200, 10100, 10500, 10400, 26300, 20500, 26600, 21300, 26400, 20600, 26200, 20800, 20700, 26500 ) \n");
+            sqlCmd.Append("               AND Status <> 'P' \n");
+            sqlCmd.Append("               AND Dato < @Date) a \n");
+            sqlCmd.Append("WHERE  rk = 1 AND Tann IS NOT NULL \n");
+            sqlCmd.Append("ORDER  BY Tann ");
+
+            return DatabaseFactory.ExecuteDataSet(sqlCmd.ToString(), null, sqlParameterList, null, 30, CommandType.Text);
         }
     }
 }
