@@ -69,6 +69,7 @@ namespace Rallavik.UI.Wpf.Tests
                 // pages, hosted in frmMdiChild
                 { typeof(OpenMessageCentralEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmMessageCentral" } },
                 { typeof(OpenIcelandSjukraEventArgs), new[] { "Rallavik.UI.Wpf.View.IcelandSjukraView" } },
+                { typeof(OpenCountyInvoicingEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmCountyInvoicing" } },
                 { typeof(OpenPerioStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.PerioStatisticsView", "Rallavik.UI.Wpf.ViewModel.PerioStatisticsViewModel" } },
             };
             HashSet<string> built = BuiltTypes();
