@@ -431,17 +431,17 @@ namespace OPUS.UI.Main
                         receiverActorId = null;
                         break;
 
-                    case OPUS.Main.SMS_Patient.Customer:
+                    case OPUS.Main.SMS_Patient.Active:
                         int cusId = app.ActiveCustomer.ActorID;
                         if (cusId != 0) receiverActorId = (int?)cusId;
                         else receiverActorId = -(int)recipient;
                         break;
 
-                    case OPUS.Main.SMS_Patient.Patient:
+                    case OPUS.Main.SMS_Patient.IsPatient:
                         receiverActorId = -(int)recipient;
                         break;
 
-                    case OPUS.Main.SMS_Patient.Others:
+                    case OPUS.Main.SMS_Patient.NoPatient:
                         receiverActorId = -(int)recipient;
                         break;
                 }

@@ -683,7 +683,7 @@ namespace OPUS.UI.Main
                 // Every member except None takes its label from resource
                 // "frmSMSListSent_Recipient_" plus the member name. If that resource is missing,
                 // the member name itself is shown.
-                if (_id != (int)SMS_Patient.None)
+                if (_id != (int)SMS_Patient.All)
                 {
                     string _resourceStringName = "frmSMSListSent_Recipient_" + _enumName;
                     string _resStr = UI.Main.Properties.Resources.ResourceManager.GetString(_resourceStringName);
@@ -836,7 +836,7 @@ namespace OPUS.UI.Main
 
             List<CboItemOpus> _list = new List<CboItemOpus>();
             // Values in the range with no enum name are skipped. NONE becomes the "All" entry.
-            for (int enumVal = (int)SMS_Type.NONE; enumVal <= (int)SMS_Type.APPOINTMENT_REMINDER_3; enumVal++)
+            for (int enumVal = (int)SMS_Type.NONE; enumVal <= System.Linq.Enumerable.Max((int[])Enum.GetValues(typeof(SMS_Type))); enumVal++)
             {
                 SMS_Type _smsType = (SMS_Type)enumVal;
 
@@ -958,7 +958,7 @@ namespace OPUS.UI.Main
                 OpusGlobal _app = OpusGlobal.Instance();
 
                 // Localize database filter variables from fields
-                SMS_Patient _recipient = SMS_Patient.None;
+                SMS_Patient _recipient = SMS_Patient.All;
                 System.Nullable<int> _customerID = null;
                 System.Nullable<int> _businessID = null;
                 System.Nullable<int> _employeeID = null;
@@ -980,7 +980,7 @@ namespace OPUS.UI.Main
                         _customerID = null;
                         break;
 
-                    case SMS_Patient.ActivePatient:
+                    case SMS_Patient.Active:
                         {
                             int _id = _app.ActiveCustomer.ActorID;
                             if (_id != 0)
@@ -997,13 +997,13 @@ namespace OPUS.UI.Main
                         }
                         break;
 
-                    case SMS_Patient.GuarantorOrActive:
+                    case SMS_Patient.IsPatient:
                         // GuarantorOrActive and ClosestRelative are always sent as negative mode
                         // codes, never as an ID.
                         _customerID = -(int)_recipient;
                         break;
 
-                    case SMS_Patient.ClosestRelative:
+                    case SMS_Patient.NoPatient:
                         _customerID = -(int)_recipient;
                         break;
 

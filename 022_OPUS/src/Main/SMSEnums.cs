@@ -43,7 +43,10 @@ namespace OPUS.Main
         /// </summary>
         All = -1,
         NotRead = 0,
-        Read = 1
+        Read = 1,
+        // 032's frmSMSListReceived: no filter, and read.
+        Unset = All,
+        Yes = Read
     }
 
     [Serializable]
@@ -51,7 +54,10 @@ namespace OPUS.Main
     {
         All = -1,
         NoStatus = 0,
-        FollowUp = 1
+        FollowUp = 1,
+        // 032's frmSMSListReceived: no filter, and no follow-up.
+        Unset = All,
+        None = NoStatus
     }
 
     [Serializable]
@@ -145,7 +151,25 @@ namespace OPUS.Main
         CancelledAfterReplied = CancelledAndAnswered,
         RescheduledBeforeSent = RescheduledAndScheduled,
         RescheduledAfterSent = RescheduledAndSent,
-        RescheduledAfterReplied = RescheduledAndAnswered
+        RescheduledAfterReplied = RescheduledAndAnswered,
+        // The names 032's frmSMS pieces, frmSMSListSent, frmSendMailList and ConsolidatedSMSVisitor (other versions) read:
+        // a message waiting to be sent, sent (delivered), replied to (received, confirmed), failed, and not sent yet.
+        SMS_Status_PendingSend = Scheduled,
+        Queued = Scheduled,
+        SMS_Status_Sent = Sent,
+        Transmitted = Sent,
+        SMS_Status_Received = Answered,
+        Confirmed = Answered,
+        UnableToSend = Failed,
+        Retrying = Retries,
+        NotSent = NoStatus,
+        // frmSMSListSent: NONE is the list's "all" entry (and an empty status), NONE_CONFIRMED the last state it lists.
+        NONE = All,
+        NONE_CONFIRMED = ErrorInProcess,
+        // new: a message handed to the sender and not yet reported back (frmSMSListSent never offers it in its
+        // filter, frmSendMailList shows it for a mail being sent); no state of this enum stands for it. 512 is a free bit.
+        IN_QUEUE = 512,
+        Sending = IN_QUEUE
     }
 
     /// <summary>
@@ -172,7 +196,36 @@ namespace OPUS.Main
         GeneralMessage = General,
         PostBooking = POST_Booking,
         RecallCardSMS = Recall,
-        CancellationConfirmationSMS = CancellationConfirmation
+        CancellationConfirmationSMS = CancellationConfirmation,
+        // The names 032's frmSMS pieces (other versions) read for the four reminder panels of a booking: first,
+        // second and third reminder and the message after the appointment (panel 4).
+        SMS_Reminder1 = Reminder1,
+        SMS_Reminder2 = Reminder2,
+        SMS_Reminder3 = Reminder3,
+        SMS_PostReminder = POST_Booking,
+        ReminderSMS_1 = Reminder1,
+        ReminderSMS_2 = Reminder2,
+        InviteReplySMS_1 = Reminder3,
+        PayReminderSMS = POST_Booking,
+        PostReminder = POST_Booking,
+        // The one-off messages they show in panel 1: a general message, a confirmation of a changed booking, a recall
+        // invitation, a payment message.
+        Information = General,
+        SMS_Notification = General,
+        ReminderSMS = General,
+        Change = BookingConfirmation,
+        InviteSMS = Recall,
+        PaySMS = PaymentInfo,
+        // ConsolidatedSMSVisitor: one reminder for all of a patient's appointments of a day.
+        ConsolidatedReminder = MultipleAppointmentsReminder,
+        // frmSMSListSent: NONE is the list's "all" entry (and an empty type); a new message to the patient of a sent one.
+        NONE = All,
+        DOUBLE_BOOKING = General,
+        // new (frmSMS.cs, frmSMS.2.cs): one-off messages of other versions with no type here: a waiting-list message,
+        // a fourth reminder and the message asking for a mobile number.
+        Wait = 16,
+        SMS_Reminder4 = 17,
+        SMS_SetMobile = 18
     }
 
     [Serializable]
