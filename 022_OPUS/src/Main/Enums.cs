@@ -53,6 +53,8 @@ namespace OPUS.Main
         Provider = 6,
         // SjukraService (Icelandic TLK) reads its settings under this scope; the first commit gives it no number: new.
         dentaltreatments = 7,
+        // 032's frmFMNotifications reads the services set up for the whole database (business -1) under this name.
+        Permanent = Database,
     }
 
     /// <summary>

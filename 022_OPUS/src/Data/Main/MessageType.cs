@@ -8,6 +8,10 @@ namespace OPUS.Data.Main
         LOGON = 3,
         ACTIVITY = 4,
         INFO = 5,
-        CLIENTEND = 6
+        CLIENTEND = 6,
+        // The names 032's Messenger reads: a text to another participant, joining and leaving.
+        Text = SENDMESSAGE,
+        Register = LOGON,
+        Quit = LOGOFF
     }
 }

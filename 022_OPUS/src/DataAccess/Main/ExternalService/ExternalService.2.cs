@@ -47,7 +47,10 @@ namespace OPUS.DataAccess.Main.ExternalService
             NationalRegistryIceland,
             Rivr,
             eRecept_SFM,
-            Hpr
+            Hpr,
+            // new: 032's frmFMNotifications reads the administration inbox of the e-prescription module (FM) under
+            // this service; no member here stands for it.
+            ScriptCentral
         }
 
         public enum ButtonName
