@@ -2452,8 +2452,11 @@ namespace OPUS.UI.Components
         public enum CommunicationEditorMode
         {
             Template = 0,
-            CommunicationItem = 1
-
+            CommunicationItem = 1,
+            // The names 032's frmCommunicationTemplate (editing templates) and frmCommunicationItem (writing and
+            // printing a document from one) set.
+            CommunicationTemplate = Template,
+            BROWSE = CommunicationItem
         }
 
         /// <summary>

@@ -51,7 +51,7 @@ namespace DataDynamics.ActiveReports
         public LayoutAction LayoutAction { get; set; } = LayoutAction.MoveLayout | LayoutAction.NextRecord | LayoutAction.PrintSection;
         public int PageNumber { get; private set; }
         /// <summary>The report stops when its document reaches this many pages (0: no limit).</summary>
-        public int MaxPages { get; set; } = 10000;
+        public long MaxPages { get; set; } = 10000;
         public string Name { get; set; }
         public string UserData { get; set; }
         public bool ShowParameterUI { get; set; } = true;

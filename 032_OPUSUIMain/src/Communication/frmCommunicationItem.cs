@@ -230,11 +230,11 @@ namespace OPUS.UI.Main.Communication {
         public void CreateLetter(object sender, EventArgs e) {
 
             switch (messageType) {
-                case ExternalMessageTypesEnum.LetterToGuardian:
+                case ExternalMessageTypesEnum.REMITTANCE_LETTER_TO_PATIENT:
                     Facade.Remittance.CreateLetterToPatientMessage(remittanceGuid);
                     break;
                     
-                case ExternalMessageTypesEnum.Verification:
+                case ExternalMessageTypesEnum.REMITTANCE_ACK:
                     Facade.Remittance.CreateVerificationMessage(remittanceGuid);
                     break;
                     
