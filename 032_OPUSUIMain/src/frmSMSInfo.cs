@@ -8,16 +8,13 @@ using System.Data;
 using Infragistics.Win.UltraWinGrid;
 
 using OPUS.Data.Main;
-using OPUS.Person;
 using OPUS.Data;
 using OPUS.Global;
-using OPUS.BaseUI;
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.UI.Main.Properties;
 
 using OPUS.UI.General;
-using OPUS.ERecepts;
 using static OPUS.DataAccess.DBManager;
 
 
