@@ -396,6 +396,7 @@ namespace OPUS.Main
             this.mnuSendSMS1.Size = new System.Drawing.Size(218, 22);
             this.mnuSendSMS1.Text = "Send SMS";
             this.mnuSendSMS1.Visible = false;
+            this.mnuSendSMS1.Click += new System.EventHandler(this.mnuSendSMS1_Click);
             //
             // mnuAppointments
             //
@@ -674,6 +675,7 @@ namespace OPUS.Main
             this.mnuEmailSent.Name = "mnuEmailSent";
             this.mnuEmailSent.Size = new System.Drawing.Size(97, 22);
             this.mnuEmailSent.Text = "Sent";
+            this.mnuEmailSent.Click += new System.EventHandler(this.mnuEmailSent_Click);
             //
             // menuSMSList
             //
@@ -688,12 +690,14 @@ namespace OPUS.Main
             mnuSent.Name = "mnuSent";
             mnuSent.Size = new System.Drawing.Size(121, 22);
             mnuSent.Text = "Sent";
+            mnuSent.Click += new System.EventHandler(this.mnuSent_Click);
             // 
             // mnuRecieved
             // 
             mnuRecieved.Name = "mnuRecieved";
             mnuRecieved.Size = new System.Drawing.Size(121, 22);
             mnuRecieved.Text = "Recieved";
+            mnuRecieved.Click += new System.EventHandler(this.mnuRecieved_Click);
 
             //
             // mnuEdifactelisteKvittering
@@ -765,6 +769,7 @@ namespace OPUS.Main
             this.mnuSendSMS2.Size = new Size(214, 22);
             this.mnuSendSMS2.Text = "Send SMS";
             this.mnuSendSMS2.Visible = false;
+            this.mnuSendSMS2.Click += new System.EventHandler(this.mnuSendSMS2_Click);
             //
             // mnuWordProcessor
             //
@@ -778,6 +783,7 @@ namespace OPUS.Main
             this.mnuOpusMessenger.Size = new Size(214, 22);
             this.mnuOpusMessenger.Text = "OPUS Messenger";
             this.mnuOpusMessenger.Visible = false;
+            this.mnuOpusMessenger.Click += new System.EventHandler(this.mnuOpusMessenger_Click);
             //
             // mnuAccountingSoftware
             //
@@ -938,6 +944,7 @@ namespace OPUS.Main
             this.mnuEditTemplates.Name = "mnuEditTemplates";
             this.mnuEditTemplates.Size = new Size(239, 22);
             this.mnuEditTemplates.Text = "Edit Templates";
+            this.mnuEditTemplates.Click += new System.EventHandler(mnuEditTemplates_Click);
             //
             // mnuPredefinedMacros
             //

@@ -195,20 +195,6 @@ namespace OPUS.Main
             OpenPatientToothHealth();
         }
 
-        // waits for: The type or namespace name 'Messenger' could not be found
-        private void mnuOpusMessenger_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                Messenger messenger = new Messenger();
-                messenger.Show();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: The type or namespace name 'frmShowMessage' could not be found
         private void OpusMessenger_ReceivedMessage(object sender, MessageArgs e)
         {

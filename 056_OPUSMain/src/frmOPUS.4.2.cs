@@ -738,6 +738,19 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
+
+        private void mnuOpusMessenger_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Messenger messenger = new Messenger();
+                messenger.Show();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 
 }

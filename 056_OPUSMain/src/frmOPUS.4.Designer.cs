@@ -207,6 +207,7 @@ namespace OPUS.Main
             this._cmdSFMNotifications.Text = "SFM Inbox";
             this._cmdSFMNotifications.UseVisualStyleBackColor = false;
             this._cmdSFMNotifications.Visible = false;
+            this._cmdSFMNotifications.Click += new System.EventHandler(this._cmdSFMNotifications_Click);
             // 
             // _cmdFMNotifications
             // 

@@ -8,26 +8,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : OPUS.UI.General.frmBase
     {
-        // waits for: The name 'OpenSMS' does not exist in the current context
-        private SendSMSResult OpusGlobal_OpenSMS(object sender, OPUS.Global.OpusSMSFormEventArgs e)
-        {
-            try
-            {
-                if (e.BookingID != 0)
-                {
-                    return OpenSMS(e.DataSMS, e.BookingID, e.CustomerID, e.EmployeeID, e.BusinessID, e.ActivityStart, e.ActivityEnd, e.CheckSMSService);
-                }
-                else
-                {
-                    return OpenSMS(e.DataSMS, e.CheckSMSService);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-                return new SendSMSResult() { dialogResult = System.Windows.Forms.DialogResult.Cancel };
-            }
-        }
 
         // waits for: The name 'OpenInfoChannel' does not exist in the current context
         private void OpusGlobal_OpenInfoChannel(object sender, EventArgs e)

@@ -172,5 +172,25 @@ namespace OPUS.Main
 
         #endregion
 
+        private SendSMSResult OpusGlobal_OpenSMS(object sender, OPUS.Global.OpusSMSFormEventArgs e)
+        {
+            try
+            {
+                if (e.BookingID != 0)
+                {
+                    return OpenSMS(e.DataSMS, e.BookingID, e.CustomerID, e.EmployeeID, e.BusinessID, e.ActivityStart, e.ActivityEnd, e.CheckSMSService);
+                }
+                else
+                {
+                    return OpenSMS(e.DataSMS, e.CheckSMSService);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return new SendSMSResult() { dialogResult = System.Windows.Forms.DialogResult.Cancel };
+            }
+        }
+
     }
 }

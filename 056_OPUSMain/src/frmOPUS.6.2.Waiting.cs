@@ -285,22 +285,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frmCommunicationTemplate' does not exist in the namespace 'OPUS.UI.Main.Communication'
-        private void OpenEditTemplates()
-        {
-            try
-            {
-                UI.Main.Communication.frmCommunicationTemplate f = (UI.Main.Communication.frmCommunicationTemplate)
-                    OPUS.BusinessLogic.Facade.CommunicationTemplateManagement.CommunicationProvider;
-
-                f.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmMacro' does not exist in the namespace 'OPUS.UI.Main'
         private void OpenPredefinedMacros()
         {
@@ -481,21 +465,6 @@ namespace OPUS.Main
             catch (Exception ex)
             {
                 HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'frmSFMNotifications' does not exist in the namespace 'OPUS.UI.Main'
-        private void OpenSFMNotification()
-        {
-            try
-            {
-                var form = new OPUS.UI.Main.frmSFMNotifications();
-                form.StartPosition = FormStartPosition.Manual;
-                form.Location = new Point(0, 0);
-                this.OpenForm(form, true, false, true);
-            }
-            catch
-            {
             }
         }
 
@@ -816,12 +785,6 @@ namespace OPUS.Main
             CheckDisableClipboard();
         }
 
-        // waits for: The name 'OpenEditTemplates' does not exist in the current context
-        private void mnuEditTemplates_Click(object sender, EventArgs e)
-        {
-            OpenEditTemplates();
-        }
-
         // waits for: The name 'OpenPredefinedMacros' does not exist in the current context
         private void mnuEditMacros_Click(object sender, EventArgs e)
         {
@@ -844,15 +807,6 @@ namespace OPUS.Main
         private void mnuAlveniaPatientStatusToolStripMenuItem_Click(object sender, EventArgs e)
         {
             OpenAlveniaPatientStatus();
-        }
-
-        // waits for: The name 'OpenSFMNotification' does not exist in the current context
-        /// <summary>
-        /// Open SFM notifications.
-        /// </summary>
-        private void _cmdSFMNotifications_Click(object sender, EventArgs e)
-        {
-            OpenSFMNotification();
         }
 
         // waits for: The name 'OpenPreDefDentalContract' does not exist in the current context

@@ -289,5 +289,47 @@ namespace OPUS.Main
             OPUS.Original.frm_BehGrupper frmBehGrupp = new OPUS.Original.frm_BehGrupper();
             frmBehGrupp.ShowDialog();
         }
+
+        private void OpenEditTemplates()
+        {
+            try
+            {
+                UI.Main.Communication.frmCommunicationTemplate f = (UI.Main.Communication.frmCommunicationTemplate)
+                    OPUS.BusinessLogic.Facade.CommunicationTemplateManagement.CommunicationProvider;
+
+                f.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuEditTemplates_Click(object sender, EventArgs e)
+        {
+            OpenEditTemplates();
+        }
+
+        private void OpenSFMNotification()
+        {
+            try
+            {
+                var form = new OPUS.UI.Main.frmSFMNotifications();
+                form.StartPosition = FormStartPosition.Manual;
+                form.Location = new Point(0, 0);
+                this.OpenForm(form, true, false, true);
+            }
+            catch
+            {
+            }
+        }
+
+        /// <summary>
+        /// Open SFM notifications.
+        /// </summary>
+        private void _cmdSFMNotifications_Click(object sender, EventArgs e)
+        {
+            OpenSFMNotification();
+        }
     }
 }

@@ -212,8 +212,6 @@ namespace OPUS.Main
             this.menuPatient.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 439
             this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
-            // line 448
-            this.mnuSendSMS1.Click += new System.EventHandler(this.mnuSendSMS1_Click);
             // line 455
             this.mnuAppointments.Click += new System.EventHandler(this.mnuAppointments_Click);
             // line 462
@@ -266,12 +264,6 @@ namespace OPUS.Main
             this.mnuActivityEventLog.Click += new System.EventHandler(this.mnuActivityEventLog_Click);
             // line 739
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
-            // line 753
-            this.mnuEmailSent.Click += new System.EventHandler(this.mnuEmailSent_Click);
-            // line 768
-            mnuSent.Click += new System.EventHandler(this.mnuSent_Click);
-            // line 775
-            mnuRecieved.Click += new System.EventHandler(this.mnuRecieved_Click);
             // line 792
             this.hELFOApplikasjonskvitteringerToolStripMenuItem.Click += new System.EventHandler(hELFOApplikasjonskvitteringerToolStripMenuItem_Click);
             // line 825
@@ -280,12 +272,8 @@ namespace OPUS.Main
             this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 843
             this.mnuAutomaticRecall.Click += new System.EventHandler(this.mnuAutomaticRecall_Click);
-            // line 851
-            this.mnuSendSMS2.Click += new System.EventHandler(this.mnuSendSMS2_Click);
             // line 858
             this.mnuWordProcessor.Click += new System.EventHandler(this.mnuWordProcessor_Click);
-            // line 866
-            this.mnuOpusMessenger.Click += new System.EventHandler(this.mnuOpusMessenger_Click);
             // line 873
             this.mnuAccountingSoftware.Click += new System.EventHandler(mnuAccountingSoftware_Click);
             // line 887
@@ -312,8 +300,6 @@ namespace OPUS.Main
             this.mnuUserGroupManager.Click += new System.EventHandler(mnuUserGroupManager_Click);
             // line 1033
             this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
-            // line 1040
-            this.mnuEditTemplates.Click += new System.EventHandler(mnuEditTemplates_Click);
             // line 1047
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
             // line 1054
@@ -399,8 +385,6 @@ namespace OPUS.Main
             this._cmdALVENIAStatus.Click += new System.EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
             // line 198
             this._cmdALVENIASearch.Click += new System.EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
-            // line 218
-            this._cmdSFMNotifications.Click += new System.EventHandler(this._cmdSFMNotifications_Click);
             // line 238
             this._cmdFMNotifications.Click += new System.EventHandler(this._cmdFMNotifications_Click);
             // line 382

@@ -56,45 +56,6 @@ namespace OPUS.Main
             frm.Show(this);
         }
 
-        // waits for: The name 'OpenSMSSentList' does not exist in the current context
-        private void mnuSent_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenSMSSentList();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The name 'OpenEmailHistory' does not exist in the current context
-        private void mnuEmailSent_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenEmailHistory(false);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The name 'OpenSMSRecievedList' does not exist in the current context
-        private void mnuRecieved_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenSMSRecievedList();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenPreblock' does not exist in the current context
         private void mnuPreblock_Click(System.Object eventSender, System.EventArgs eventArgs)
         {
@@ -422,20 +383,6 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The type or namespace name 'frmSMSInfo' could not be found
-        private void OpenSmsInformation()
-        {
-            try
-            {
-                var frmInfo = new frmSMSInfo();
-                frmInfo.ShowDialog();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'modPrintOuts' does not contain a definition for 'PrintPatientInfo'
         /// <summary>
         /// Prints each section in turn. An exception in any step stops the remaining printouts and
@@ -463,73 +410,6 @@ namespace OPUS.Main
             catch (Exception ex)
             {
                 HandleError(ex);
-            }
-        }
-
-        // waits for: 'SMS_Type' does not contain a definition for '_NONE'
-        /// <summary>
-        /// A single SMS is built for the active patient and edited in frmSMS. The list is saved
-        /// only on OK, and each entry in smsList is written, since the dialog works on that list.
-        /// When checkSMSService is true, the send returns silently if the SMS service is not usable
-        /// for the active business.
-        /// </summary>
-        private void SendPatientSMS(bool checkSMSService)
-        {
-            var uiSms = new SMS();
-            if (checkSMSService)
-            {
-                if (!uiSms.IsServiceStateOK(_objGlobal.ActiveBusiness.ActorID, true))
-                {
-                    return;
-                }
-            }
-            ArrayList smsList = new ArrayList(1);
-            // Booking ID -1 is passed to obtain a DataSet for the new rows, which UpdateSMS later
-            // writes into.
-            DataSet dsSMS = uiSms.GetSMSByBookingID(-1);
-            DateTime Time = System.DateTime.Now;
-            DataSMS objSMS = uiSms.SetupSMS(SMS_Type._NONE, _objGlobal.ActiveCustomer.ActorID, _objGlobal.ActiveEmployee.ActorID, _objGlobal.ActiveBusiness.ActorID, Time, Time, 0M, 0);
-            objSMS.SMSStatus = SMS_Status.Editing;
-            smsList.Add(objSMS);
-            var frmSms = new frmSMS(smsList, false);
-
-            if (frmSms.ShowDialog() == DialogResult.OK)
-            {
-                foreach (var sms in smsList)
-                {
-                    uiSms.UpdateSMS(dsSMS, (DataSMS)sms);
-                }
-            }
-        }
-
-        // waits for: 'SMS_Type' does not contain a definition for '_NONE'
-        /// <summary>
-        /// Same flow as SendPatientSMS, but with no patient (actor 0), blank text and receivers,
-        /// and only the originally created object saved on OK.
-        /// </summary>
-        private void SendGeneralSMS(bool checkSMSService)
-        {
-            var uiSms = new SMS();
-            if (checkSMSService)
-            {
-                if (!uiSms.IsServiceStateOK(_objGlobal.ActiveBusiness.ActorID, true))
-                {
-                    return;
-                }
-            }
-            ArrayList smsList = new ArrayList(1);
-            DataSet dsSMS = uiSms.GetSMSByBookingID(-1);
-            DateTime Time = System.DateTime.Now;
-            DataSMS objSMS = uiSms.SetupSMS(SMS_Type._NONE, 0, _objGlobal.ActiveEmployee.ActorID, _objGlobal.ActiveBusiness.ActorID, Time, Time, 0M, 0);
-            objSMS.SMSText = "";
-            objSMS.SMSReceivers = "";
-            objSMS.SMSStatus = SMS_Status.Editing;
-            smsList.Add(objSMS);
-            var frmSms = new frmSMS(smsList);
-
-            if (frmSms.ShowDialog(this) == DialogResult.OK)
-            {
-                uiSms.UpdateSMS(dsSMS, objSMS);
             }
         }
 
@@ -676,12 +556,6 @@ namespace OPUS.Main
         private void mnuPredefinedBookings_Click(object sender, EventArgs e)
         {
             OpenPredefinedBookings();
-        }
-
-        // waits for: The name 'OpenSmsInformation' does not exist in the current context
-        private void mnuSMSInfo_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSmsInformation();
         }
 
         // waits for: The name 'SendPatientSMS' does not exist in the current context

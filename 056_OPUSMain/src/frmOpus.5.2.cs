@@ -573,5 +573,124 @@ namespace OPUS.Main
             OpenSetupAllHourlyRates();
         }
 
+        private void mnuSent_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenSMSSentList();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuEmailSent_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenEmailHistory(false);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuRecieved_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenSMSRecievedList();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenSmsInformation()
+        {
+            try
+            {
+                var frmInfo = new frmSMSInfo();
+                frmInfo.ShowDialog();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// A single SMS is built for the active patient and edited in frmSMS. The list is saved
+        /// only on OK, and each entry in smsList is written, since the dialog works on that list.
+        /// When checkSMSService is true, the send returns silently if the SMS service is not usable
+        /// for the active business.
+        /// </summary>
+        private void SendPatientSMS(bool checkSMSService)
+        {
+            var uiSms = new SMS();
+            if (checkSMSService)
+            {
+                if (!uiSms.IsServiceStateOK(_objGlobal.ActiveBusiness.ActorID, true))
+                {
+                    return;
+                }
+            }
+            ArrayList smsList = new ArrayList(1);
+            // Booking ID -1 is passed to obtain a DataSet for the new rows, which UpdateSMS later
+            // writes into.
+            DataSet dsSMS = uiSms.GetSMSByBookingID(-1);
+            DateTime Time = System.DateTime.Now;
+            DataSMS objSMS = uiSms.SetupSMS(SMS_Type._NONE, _objGlobal.ActiveCustomer.ActorID, _objGlobal.ActiveEmployee.ActorID, _objGlobal.ActiveBusiness.ActorID, Time, Time, 0M, 0);
+            objSMS.SMSStatus = SMS_Status.Editing;
+            smsList.Add(objSMS);
+            var frmSms = new frmSMS(smsList, false);
+
+            if (frmSms.ShowDialog() == DialogResult.OK)
+            {
+                foreach (var sms in smsList)
+                {
+                    uiSms.UpdateSMS(dsSMS, (DataSMS)sms);
+                }
+            }
+        }
+
+        /// <summary>
+        /// Same flow as SendPatientSMS, but with no patient (actor 0), blank text and receivers,
+        /// and only the originally created object saved on OK.
+        /// </summary>
+        private void SendGeneralSMS(bool checkSMSService)
+        {
+            var uiSms = new SMS();
+            if (checkSMSService)
+            {
+                if (!uiSms.IsServiceStateOK(_objGlobal.ActiveBusiness.ActorID, true))
+                {
+                    return;
+                }
+            }
+            ArrayList smsList = new ArrayList(1);
+            DataSet dsSMS = uiSms.GetSMSByBookingID(-1);
+            DateTime Time = System.DateTime.Now;
+            DataSMS objSMS = uiSms.SetupSMS(SMS_Type._NONE, 0, _objGlobal.ActiveEmployee.ActorID, _objGlobal.ActiveBusiness.ActorID, Time, Time, 0M, 0);
+            objSMS.SMSText = "";
+            objSMS.SMSReceivers = "";
+            objSMS.SMSStatus = SMS_Status.Editing;
+            smsList.Add(objSMS);
+            var frmSms = new frmSMS(smsList);
+
+            if (frmSms.ShowDialog(this) == DialogResult.OK)
+            {
+                uiSms.UpdateSMS(dsSMS, objSMS);
+            }
+        }
+
+        private void mnuSMSInfo_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSmsInformation();
+        }
+
     }
 }

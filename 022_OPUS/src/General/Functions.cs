@@ -46,7 +46,7 @@ namespace OPUS.General
 				return false;
 		}
 
-		public static string NotDBNullString(this object o)
+		public static string NotDBNullString(object o)
 		{
 			if (o.GetType() == typeof(DBNull))
 				return "";
@@ -54,7 +54,7 @@ namespace OPUS.General
 				return o.ToString();
 		}
 
-		public static int NotDBNullInt(this object o)
+		public static int NotDBNullInt(object o)
 		{
 			if (o.GetType() == typeof(DBNull))
 				return 0;

@@ -169,7 +169,9 @@ namespace OPUS.Main
         // new: a message handed to the sender and not yet reported back (frmSMSListSent never offers it in its
         // filter, frmSendMailList shows it for a mail being sent); no state of this enum stands for it. 512 is a free bit.
         IN_QUEUE = 512,
-        Sending = IN_QUEUE
+        Sending = IN_QUEUE,
+        // 056's SendPatientSMS/SendGeneralSMS: a message written by hand in frmSMS, saved to be sent like a scheduled one.
+        Editing = Scheduled
     }
 
     /// <summary>
@@ -223,6 +225,8 @@ namespace OPUS.Main
         DOUBLE_BOOKING = General,
         // new (frmSMS.cs, frmSMS.2.cs): one-off messages of other versions with no type here: a waiting-list message,
         // a fourth reminder and the message asking for a mobile number.
+        // 056's SendPatientSMS/SendGeneralSMS: a message written by hand, on the general message's settings.
+        _NONE = General,
         Wait = 16,
         SMS_Reminder4 = 17,
         SMS_SetMobile = 18

@@ -1,0 +1,87 @@
+// Written from their callers: the openers of 032's communication screens that frmOPUS calls and that stand nowhere.
+// OpenSMS, the two forms of it that OpusGlobal_OpenSMS (frmOPUS.5.designer.cs) hands OpusGlobal's SMS requests to (055's
+// booking and scheduler, 032's sent-SMS list: OpusGlobal.OpenSMSWindow), shows frmSMS for the messages (with the booking
+// when there is one) and returns its result; OpenSMSSentList/OpenSMSRecievedList (the SMS list menu, frmOpus.5.2.cs) and
+// OpenEmailHistory (the e-mail list menu, and the Elderix function "EmailHistory" with true) open the lists inside the
+// main window. mnuSendSMS1_Click (Patient menu) and mnuSendSMS2_Click (Tools menu) are joined from the renamed copy
+// RALLAVIK/Main/frmRALLAVIK.cs (its patient actor type is OPUS's ActorType.Patient).
+using System;
+using System.Collections;
+using OPUS.Data.Main;
+using OPUS.Global;
+using OPUS.UI.Main;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS
+    {
+        private SendSMSResult OpenSMS(ArrayList dataSMS, bool checkSMSService)
+        {
+            using (var form = new frmSMS(dataSMS, checkSMSService))
+            {
+                form.ShowDialog(this);
+                return form.GetSMSResult();
+            }
+        }
+
+        private SendSMSResult OpenSMS(ArrayList dataSMS, long bookingID, int customerID, int employeeID, int businessID,
+                                      DateTime activityStart, DateTime activityEnd, bool checkSMSService)
+        {
+            using (var form = new frmSMS(dataSMS, checkSMSService, bookingID, customerID, employeeID, businessID, activityStart, activityEnd))
+            {
+                form.ShowDialog(this);
+                return form.GetSMSResult();
+            }
+        }
+
+        private void OpenSMSSentList()
+        {
+            this.Refresh();
+            this.OpenForm(new frmSMSListSent(), false);
+        }
+
+        private void OpenSMSRecievedList()
+        {
+            this.Refresh();
+            this.OpenForm(new frmSMSListReceived(), false);
+        }
+
+        /// <param name="isStartedFromElderix">true from the Elderix function: the list opens inside the main window, which
+        /// therefore stays up.</param>
+        private void OpenEmailHistory(bool isStartedFromElderix)
+        {
+            this.Refresh();
+            this.OpenForm(new frmSendMailList(), false);
+        }
+
+        private void mnuSendSMS1_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                // Refresh forces an immediate repaint of the main window before the check and the
+                // modal dialog start.
+                Refresh();
+                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
+                {
+                    SendPatientSMS(true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+        private void mnuSendSMS2_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Refresh();
+                SendGeneralSMS(true); //True; check if sms service is online when opening..
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+    }
+}
