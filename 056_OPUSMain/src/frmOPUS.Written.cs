@@ -115,6 +115,7 @@ namespace OPUS.Main
             SetUp(this.mnuPrescriptionListsOwn, "mnuPrescriptionListsOwn", "Prescription lists");
             SetUp(this.mnuPrintoutTextsPerBusiness, "mnuPrintoutTextsPerBusiness", "Printout texts");
             SetUp(this.mnuSMSInfo, "mnuSMSInfo", "SMS information");
+            this.mnuSMSInfo.Click += new EventHandler(this.mnuSMSInfo_Click);
             SetUp(this.mnuSMSSetting, "mnuSMSSetting", "SMS settings");
             SetUp(this.mnuSMSMultipleAppointments, "mnuSMSMultipleAppointments", "SMS for multiple appointments");
             SetUp(this.mnuPaymentTerms, "mnuPaymentTerms", "Payment terms");
