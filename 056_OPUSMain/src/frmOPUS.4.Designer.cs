@@ -227,6 +227,7 @@ namespace OPUS.Main
             this._cmdFMNotifications.Text = "FM Inbox";
             this._cmdFMNotifications.UseVisualStyleBackColor = false;
             this._cmdFMNotifications.Visible = false;
+            this._cmdFMNotifications.Click += new System.EventHandler(this._cmdFMNotifications_Click);
             // 
             // _cmdMessageCentral
             // 

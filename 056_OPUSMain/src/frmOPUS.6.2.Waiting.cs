@@ -468,24 +468,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'CloseOpenWindows' does not exist in the current context
-        private void _cmdFMNotifications_Click(object sender, EventArgs e)
-        {
-            CloseOpenWindows();
-
-            try
-            {
-                UI.Main.frmFMNotifications form = new UI.Main.frmFMNotifications();
-                form.StartPosition = FormStartPosition.Manual;
-                form.Location = new Point(0, 0);
-                this.OpenForm(form, true, false, true);
-            }
-            catch
-            {
-            }
-
-        }
-
         // waits for: 'ExternalMessageController' does not contain a definition for 'GetAllUnreadMessages' and no accessible extension method 'GetAllUnreadMessages' accepting a first argument of type 'ExternalMessageController' could be found
         public void TimerEventProcessor(Object myObject,
                                         EventArgs myEventArgs)

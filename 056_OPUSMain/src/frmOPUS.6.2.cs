@@ -331,5 +331,22 @@ namespace OPUS.Main
         {
             OpenSFMNotification();
         }
+
+        private void _cmdFMNotifications_Click(object sender, EventArgs e)
+        {
+            CloseOpenWindows();
+
+            try
+            {
+                UI.Main.frmFMNotifications form = new UI.Main.frmFMNotifications();
+                form.StartPosition = FormStartPosition.Manual;
+                form.Location = new Point(0, 0);
+                this.OpenForm(form, true, false, true);
+            }
+            catch
+            {
+            }
+
+        }
     }
 }

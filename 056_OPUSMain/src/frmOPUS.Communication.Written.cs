@@ -4,7 +4,8 @@
 // when there is one) and returns its result; OpenSMSSentList/OpenSMSRecievedList (the SMS list menu, frmOpus.5.2.cs) and
 // OpenEmailHistory (the e-mail list menu, and the Elderix function "EmailHistory" with true) open the lists inside the
 // main window. mnuSendSMS1_Click (Patient menu) and mnuSendSMS2_Click (Tools menu) are joined from the renamed copy
-// RALLAVIK/Main/frmRALLAVIK.cs (its patient actor type is OPUS's ActorType.Patient).
+// RALLAVIK/Main/frmRALLAVIK.cs (its patient actor type is OPUS's ActorType.Patient). CloseOpenWindows, which the FM
+// notifications button calls first, closes the windows open in the main window as the Window menu's item does.
 using System;
 using System.Collections;
 using OPUS.Data.Main;
@@ -52,6 +53,15 @@ namespace OPUS.Main
         {
             this.Refresh();
             this.OpenForm(new frmSendMailList(), false);
+        }
+
+        /// <summary>
+        /// The FM notifications button (_cmdFMNotifications_Click) closes the windows open in the main window before it opens the
+        /// list: as Window > Close open windows does.
+        /// </summary>
+        private void CloseOpenWindows()
+        {
+            mnuCloseOpenWindows_Click(this, EventArgs.Empty);
         }
 
         private void mnuSendSMS1_Click(object sender, EventArgs e)

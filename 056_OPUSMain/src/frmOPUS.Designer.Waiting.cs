@@ -385,8 +385,6 @@ namespace OPUS.Main
             this._cmdALVENIAStatus.Click += new System.EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
             // line 198
             this._cmdALVENIASearch.Click += new System.EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
-            // line 238
-            this._cmdFMNotifications.Click += new System.EventHandler(this._cmdFMNotifications_Click);
             // line 382
             this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // line 406
