@@ -1,4 +1,8 @@
+using System.Collections.Generic;
+using System.Linq;
 using System.Windows.Forms;
+using OPUS.Main;
+using OPUS.UI.General;
 using OPUS.UI.Main;
 using Xunit;
 
@@ -27,6 +31,23 @@ namespace UIMain.Tests
                 Assert.EndsWith("2", form.lblNumberOfSms1.Text);
                 Assert.Equal("159", left.Text);
             }
+        }
+
+        // The sent-SMS list filters by recipient (each selector once: all, the active patient, and the two selectors the
+        // query reads as -2/-3) and by any message type, up to the last one.
+        [Fact]
+        public void TheSentListOffersEachRecipientOnceAndEveryMessageType()
+        {
+            var recipients = new OpusComboBox();
+            frmSMSListSent.LoadCboRecipient(ref recipients);
+            Assert.Equal(new[] { 0, 1, 2, 3 }, ((List<CboItemOpus>)recipients.DataSource).Select(i => i.ID).ToArray());
+
+            var types = new OpusComboBox();
+            frmSMSListSent.LoadCboSmsType(ref types);
+            var ids = ((List<CboItemOpus>)types.DataSource).Select(i => i.ID).ToList();
+            Assert.Equal((int)SMS_Type.All, ids.First());
+            Assert.Contains((int)SMS_Type.MultipleAppointmentsReminder, ids);
+            Assert.Equal(ids.Count, ids.Distinct().Count());
         }
     }
 }
