@@ -207,6 +207,7 @@ namespace OPUS.Main
             this._cmdSFMNotifications.Text = "SFM Inbox";
             this._cmdSFMNotifications.UseVisualStyleBackColor = false;
             this._cmdSFMNotifications.Visible = false;
+            this._cmdSFMNotifications.Click += new System.EventHandler(this._cmdSFMNotifications_Click);
             // 
             // _cmdFMNotifications
             // 
@@ -226,6 +227,7 @@ namespace OPUS.Main
             this._cmdFMNotifications.Text = "FM Inbox";
             this._cmdFMNotifications.UseVisualStyleBackColor = false;
             this._cmdFMNotifications.Visible = false;
+            this._cmdFMNotifications.Click += new System.EventHandler(this._cmdFMNotifications_Click);
             // 
             // _cmdMessageCentral
             // 
