@@ -133,3 +133,22 @@ namespace OPUS.Main
         HL7 = Sms
     }
 }
+
+namespace OPUS.UI.Scheduler
+{
+    // The days of the week as flags: a planner's ShowWeekDay (smallint) is a mask of them, and SchedulerUI shows only
+    // the days whose flag is set (None: every day). The bits run from Monday; no SQL or form of the first commit
+    // gives them: new.
+    [Flags]
+    public enum OpusWeekDay : short
+    {
+        None = 0,
+        Monday = 1,
+        Tuesday = 2,
+        Wednesday = 4,
+        Thursday = 8,
+        Friday = 16,
+        Saturday = 32,
+        Sunday = 64
+    }
+}

@@ -13,7 +13,6 @@
 //   internal void OpenPlannerNote(int plannerNoteID, DateTime plannerDate, Resource plannerRes  --  CS0246: The type or namespace name 'PlannerNoteUI' could not be found
 //   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found
 //   public void OpenPreblock(Form parentForm)  --  CS0246: The type or namespace name 'frmPreblock' could not be found
-//   public Form GetSchedulerForm(Size mdiParentSize)  --  CS0246: The type or namespace name 'SchedulerUI' could not be found
 //   public Form GetAppointmentStatistics()  --  CS0246: The type or namespace name 'frmAppointmentStatistics' could not be found
 //   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found
 //   public Form GetResourceForm()  --  CS0246: The type or namespace name 'ResourceUI' could not be found
@@ -190,15 +189,6 @@ namespace OPUS.UI.Scheduler
             GetPreblockModelDynamic();
         }
 
-        /// <summary>
-        /// Gets the scheduler form.
-        /// </summary>
-        public Form GetSchedulerForm(Size mdiParentSize)
-        {
-            // Data is reloaded from the database each time a scheduler form is created.
-            RefreshFromDB();
-            return new SchedulerUI(this, mdiParentSize).frm;
-        }
 
         public Form GetAppointmentStatistics()
         {

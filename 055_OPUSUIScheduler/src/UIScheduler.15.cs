@@ -563,6 +563,16 @@ namespace OPUS.UI.Scheduler
 
 
         #endregion
+
+        /// <summary>
+        /// Gets the scheduler form.
+        /// </summary>
+        public Form GetSchedulerForm(Size mdiParentSize)
+        {
+            // Data is reloaded from the database each time a scheduler form is created.
+            RefreshFromDB();
+            return new SchedulerUI(this, mdiParentSize).frm;
+        }
     }
 
     #endregion

@@ -170,5 +170,22 @@ namespace OPUS.UI.Scheduler
         {
             _employess = null;
         }
+
+        /// <summary>
+        /// The flag of a day of the week, as a planner's weekday mask holds it (SchedulerUI tests the shown days with it).
+        /// </summary>
+        internal static OpusWeekDay GetWeekDay(DayOfWeek dayOfWeek)
+        {
+            switch (dayOfWeek)
+            {
+                case DayOfWeek.Monday: return OpusWeekDay.Monday;
+                case DayOfWeek.Tuesday: return OpusWeekDay.Tuesday;
+                case DayOfWeek.Wednesday: return OpusWeekDay.Wednesday;
+                case DayOfWeek.Thursday: return OpusWeekDay.Thursday;
+                case DayOfWeek.Friday: return OpusWeekDay.Friday;
+                case DayOfWeek.Saturday: return OpusWeekDay.Saturday;
+                default: return OpusWeekDay.Sunday;
+            }
+        }
     }
 }

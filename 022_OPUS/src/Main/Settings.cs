@@ -301,7 +301,21 @@ namespace OPUS.Main
         AutoRefreshSharedPlanner = UpdateSchedulerWhenActivated,
         // 055's frmScheduler: the planner is a group planner (no personal or schema view). New: no SQL or seed data of
         // the first commit names it.
-        PlannerIsGroupPlanner = 51
+        PlannerIsGroupPlanner = 51,
+        // 055's SchedulerUI reads and saves the planner's settings under another version's names: the first and last
+        // shown time, the day choice, the last planner, the time line, the work week's days, the recall flag of working
+        // hours, the grey mark, the icons, the personal bookings and the refresh interval are the settings above.
+        MinRow = StartTime,
+        MaxRow = EndTime,
+        DefaultDays = ShowNumberOfDays,
+        LastUsedPlanner = LastPlanner,
+        DisplayTimeLine = DisplayTimeline,
+        WorkWeekDefaultDays = DaysToDisplayOnWeekButton,
+        Diary_AcceptRecall = WorkingHourAcceptRecall,
+        Diary_GreyMark = GreyMark,
+        Diary_Icons = ShowIcons,
+        Diary_ShowPersBookInResource = ShowPersonalBookings,
+        ActivityResetTimeOut = AutomaticallyUpdateSchedulerInterval
     }
 
     [Serializable]

@@ -22,6 +22,10 @@ namespace OPUS.Main
         // 055's grid (GetTimeSlotFromXY) reads the form's view under these names: the normal view is the appointment
         // book; the service-request view (bookings without a patient) stands in no other form: new.
         vmNormal = Scheduler,
-        vmServiceRequest = 6
+        vmServiceRequest = 6,
+        // 055's SchedulerUI names the working-hours view and the schedule's bookings view after another version.
+        WorkHours = WorkingHours,
+        SchedulerWorkingHours = WorkingHours,
+        SchedulerBookings = ScheduleBookings
     }
 }

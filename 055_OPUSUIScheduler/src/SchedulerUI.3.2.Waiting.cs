@@ -1,0 +1,472 @@
+// Left out: members that wait for what stands nowhere in the build; the project file names the reason.
+// Moved unchanged from SchedulerUI.3.2.cs; each member with its first error:
+//   private void bookingMI_Click(object sender, EventArgs e)  --  CS0246: The type or namespace name 'OpusPatient' could not be found
+//   private OpusContextMenu GetPopupWorkPeriodMenu(WorkingHour workingHour)  --  CS0117: 'eWorkingHourStatus' does not contain a definition for 'Planned'
+//   private void HideControls(bool visible)  --  CS0117: 'PlannerSettings' does not contain a definition for 'UseClassicWorkHoursView'
+//   private void cmdProviderSetting_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerEmployee'
+//   private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayIconsOnBooking'
+//   private void mnuPreDef_Click(object sender, EventArgs e)  --  CS0103: The name 'NewBooking' does not exist in the current context
+//   private void mnuPreBlock_Click(object sender, EventArgs e)  --  CS0103: The name 'NewPreblock' does not exist in the current context
+//   private void Calendar_DateSelected(object sender, EventArgs e)  --  CS0103: The name 'PopulateGrid' does not exist in the current context
+//   private void mnuToDay_Click(object sender, EventArgs e)  --  CS0103: The name 'PopulateGrid' does not exist in the current context
+using System;
+using System.Data;
+using System.Drawing;
+using System.Globalization;
+using System.Linq;
+using System.Windows.Forms;
+using OPUS.Data.Main;
+using OPUS.Data.Scheduler;
+using OPUS.General;
+using OPUS.Global;
+using OPUS.Main;
+using OPUS.UI.General;
+using OPUS.UI.Main;
+using OPUS.UI.Main.Communication;
+// stands nowhere: using OPUS.UI.Main.Journal;
+using OPUS.UI.Scheduler.Properties;
+
+namespace OPUS.UI.Scheduler
+{
+    public partial class SchedulerUI
+    {
+        /// <summary>
+        /// Opens a communication item for the patient of the selected booking
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void bookingMI_Click(object sender, EventArgs e)
+        {
+
+            // Assumes the selected slot is a Booking whose patient is an OpusPatient. Otherwise
+            // the casts throw.
+            Booking booking = ((Booking)_selectedTimeSlot);
+            OpusPatient patient = (OpusPatient)booking.Patient;
+            // The address-protection check and audit entry must come before any patient data is
+            // passed on. If the login is refused, nothing is opened.
+            if (
+                !_objUI.AddressProtectionLogin(patient.AddressProtection, patient.ActorID, AuditTable.Patient, AuditType.Print, 9908, string.Format("PatientID {0} communication template print with code 6/7", patient.ActorID))
+               ) return;
+
+            // The key set holds one "Patient" table with a single row of ActorID and BookingID.
+            // The columns take the runtime types of those values, int and long.
+            DataSet dsKeys = new DataSet();
+            int actorId = patient.ActorID;
+            long bookingID = booking.BookingID;
+            dsKeys.Tables.Add("Patient");
+            dsKeys.Tables["Patient"].Columns.Add("ActorID", actorId.GetType());
+            dsKeys.Tables["Patient"].Columns.Add("BookingID", bookingID.GetType());
+            dsKeys.Tables["Patient"].Rows.Add(new object[] { actorId, bookingID });
+
+            // The clicked menu item's Tag must hold a GUID string naming the communication
+            // template. A missing or malformed Tag throws here.
+            OpusUserControl opusUserControl = new frmCommunicationItem(new Guid((((MenuItem)sender).Tag).ToString()), dsKeys, true);
+            ((frmCommunicationItem)opusUserControl).ShowDialog();
+        }
+
+        /// <summary>
+        /// Shows popup menu for a working period
+        /// </summary>
+        /// <param name="workingHour"></param>
+        /// <returns></returns>
+        private OpusContextMenu GetPopupWorkPeriodMenu(WorkingHour workingHour)
+        {
+            // Move options are offered only for Planned work periods.
+            if (workingHour.Status != eWorkingHourStatus.Planned)
+            {
+                frmScheduler.mnuMoveDayWorkingHour.Visible = false;
+                frmScheduler.mnuMoveWorkingHour.Visible = false;
+            }
+            else
+            {
+                // Virtual resources cannot move a whole day, but the single move stays available.
+                if (_selectedTimeSlot.Resource.Virtual)
+                    frmScheduler.mnuMoveDayWorkingHour.Visible = false;
+                else
+                    frmScheduler.mnuMoveDayWorkingHour.Visible = true;
+
+                frmScheduler.mnuMoveWorkingHour.Visible = true;
+            }
+            // The check mark is set every time the menu is requested, so it matches the work
+            // period that was right-clicked.
+            frmScheduler.mnuWorkingHourAcceptRecall.Checked = workingHour.AcceptRecall;
+            return frmScheduler.cmnuWorkingHour;
+        }
+
+        /// <summary>
+        /// Sets the state of controls when the booking, workingHour or task
+        /// list is hidden or not
+        /// </summary>
+        /// <param name="visible">State of HideBookingList</param>
+        private void HideControls(bool visible)
+        {
+            // Here visible means the booking list is hidden. Collapsing Panel2 hides the working
+            // pane, and all day-range and navigation buttons follow that same flag.
+            this.frmScheduler.splitGridWorkingPane.Panel2Collapsed = visible;
+            if (!visible)
+            {
+                // _loadingData is set while the checkbox changes so its handler does not react. It
+                // is cleared before LoadEmployees, which skips loading while the flag is set.
+                _loadingData = true;
+                this.frmScheduler.chkAcceptRecall.Checked = (bool)objUI.groupSettings[PlannerSettings.Diary_AcceptRecall].Value;
+                this.frmScheduler.toolStripButtonWeek.Visible = false;
+                _loadingData = false;
+                LoadEmployees();
+                LoadSchemaBatch();
+                SetLastWorkPeriodInfo();
+            }
+            else
+            {
+                // When the pane is hidden, the colleague list is emptied and the week button
+                // follows the classic work-hours setting.
+                this.frmScheduler.chkLstEmployee.Items.Clear();
+                this.frmScheduler.toolStripButtonWeek.Visible = (bool)objUI.groupSettings[PlannerSettings.UseClassicWorkHoursView].Value;
+            }
+            this.frmScheduler.toolStripButton10day.Visible = visible;
+            this.frmScheduler.toolStripButton1day.Visible = visible;
+            this.frmScheduler.toolStripButton20day.Visible = visible;
+            this.frmScheduler.toolStripButton2day.Visible = visible;
+            this.frmScheduler.toolStripButton30day.Visible = visible;
+            this.frmScheduler.toolStripButton3day.Visible = visible;
+            this.frmScheduler.toolStripButton4day.Visible = visible;
+            this.frmScheduler.toolStripButton5day.Visible = visible;
+            this.frmScheduler.toolStripButton6day.Visible = visible;
+            this.frmScheduler.toolStripButton7day.Visible = visible;
+            this.frmScheduler.toolStripButton8day.Visible = visible;
+            this.frmScheduler.toolStripButton9day.Visible = visible;
+            this.frmScheduler.toolStripSeparator1.Visible = visible;
+            this.frmScheduler.toolStripSeparator2.Visible = visible;
+            this.frmScheduler.toolStripButtonNextDay.Visible = visible;
+            this.frmScheduler.toolStripButtonNextMonth.Visible = visible;
+            this.frmScheduler.toolStripButtonNextView.Visible = visible;
+            this.frmScheduler.toolStripButtonPrevDay.Visible = visible;
+            this.frmScheduler.toolStripButtonPrevMonth.Visible = visible;
+            this.frmScheduler.toolStripButtonPrevView.Visible = visible;
+            this.frmScheduler.toolStripButtonSearch.Visible = visible;
+            this.frmScheduler.toolStripSeparator3.Visible = visible;
+            this.frmScheduler.toolStripButtonClock.Visible = visible;
+            this.frmScheduler.toolStripButtonHideBookings.Visible = visible;
+            this.frmScheduler.toolStripButtonPrivacy.Visible = visible;
+            this.frmScheduler.toolStripButtonWaitingList.Visible = visible;
+            this.frmScheduler.toolStripDropDownButtonColour.Visible = visible;
+            this.frmScheduler.toolStripSeparator4.Visible = visible;
+        }
+
+        /// <summary>
+        /// Changes view to "plannersetting"
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void cmdProviderSetting_Click(object sender, EventArgs e)
+        {
+            objUI.OpenPlannerEmployee(this.frmScheduler, OpusGlobal.Instance().ActiveEmployee.ActorID);
+        }
+
+        /// <summary>
+        /// Handle Toolbarbuttons click
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)
+        {
+            // The button is identified by its designer Name, so renaming a toolbar item silently
+            // removes its action.
+            if (e.ClickedItem != null)
+            {
+                string name = e.ClickedItem.Name.ToString();
+                switch (name)
+                {
+                    // Change date
+                    case "toolStripButtonNextMonth":
+                    case "toolStripButtonNext12Months":
+                    case "toolStripButtonNext6Months":
+                    case "toolStripButtonNextWeek":
+                    case "toolStripButtonNextView":
+                    case "toolStripButtonNextDay":
+                    case "toolStripButtonToday":
+                    case "toolStripButtonPrevDay":
+                    case "toolStripButtonPrevView":
+                    case "toolStripButtonPrevWeek":
+                    case "toolStripButtonPrevMonth":
+                        ChangeDate(e.ClickedItem);
+                        break;
+                    // Open setting window and view
+                    case "toolStripButtonSetting":
+                        {
+                            if (objUI.OpenSchedulerSetting() == DialogResult.OK)
+                            {
+                                // Settings are reapplied to the grid only in the bookings view.
+                                // Other views pick them up when they are next built.
+                                if (frmScheduler.SchedulerView == eSchedulerView.SchedulerBookings)
+                                {
+                                    _appGrid.ShowPersonalBookingsInResources = (bool)objUI.groupSettings[PlannerSettings.Diary_ShowPersBookInResource].Value;
+                                    _appGrid.GreyMark = (bool)objUI.groupSettings[PlannerSettings.Diary_GreyMark].Value;
+                                    _appGrid.DisplayIconsOnBooking = (bool)objUI.groupSettings[PlannerSettings.Diary_Icons].Value;
+                                    this.frmScheduler.toolStripButtonWeek.Visible = (bool)objUI.groupSettings[PlannerSettings.UseClassicWorkHoursView].Value;
+                                    this.frmScheduler.TranslateButtonWeekToolTip();
+                                    _appGrid.RebindDataToColumns();
+                                }
+                            }
+                        }
+                        break;
+                    case "toolStripButtonCalendar":
+                        ShowCalendar((ToolStripButton)e.ClickedItem);
+                        break;
+                    case "toolStripButtonHideBookings":
+                        _appGrid.HideBooking = !_appGrid.HideBooking;
+                        break;
+                    case "toolStripButtonPrivacy":
+                        _appGrid.Privacy = !_appGrid.Privacy;
+                        break;
+
+                    case "toolStripButtonPrint":
+                        {
+                            // The print target, fromGrid and employee are fixed locals here. As a
+                            // result, only the Employee branch that reads the range from the grid
+                            // is taken, and the filter is always the active employee.
+                            PrintTarget printTarget = PrintTarget.Employee;
+                            bool fromGrid = true;
+                            bool employee = false;
+                            bool personalBookings = _appGrid.ShowPersonalAppBook;
+
+
+                            string filterID = "";
+                            if (!employee)
+                                filterID = OpusGlobal.Instance().ActiveEmployee.ActorID.ToString();
+                            DateTime fromTime = DateTime.Now;
+                            DateTime toTime = DateTime.Now;
+                            if (printTarget == PrintTarget.Employee)
+                            {
+                                if (fromGrid)
+                                {
+                                    // The print range runs from the first grid column's date to
+                                    // the last. This assumes the grid has at least one column.
+                                    fromTime = _appGrid.Columns[0].Date;
+                                    toTime = _appGrid.Columns[_appGrid.Columns.Count - 1].Date;
+                                }
+                                else if (employee)
+                                {
+                                    personalBookings = false;
+                                }
+                            }
+
+                            string resID = objUI.GetResourceConcatString();
+
+                            DataSet dsResult = OpusGlobal.Instance().SchedulerWebService.GetBookingForPrint(
+                                BookingDataSelection.All,
+                                fromTime,
+                                toTime, filterID,
+                                resID, personalBookings);
+
+                            foreach (DataRow drp in dsResult.Tables["Period"].Rows)
+                            {
+                                // Looks up the parent through the relation named "Period". This
+                                // assumes the returned data set defines that relation and that
+                                // every period row has a parent.
+                                DataRow drb = drp.GetParentRow("Period");
+
+                                string pridechar = "";
+                                if (drb["Pride"] != DBNull.Value)
+                                    pridechar = " ";
+
+                                switch ((ePride)Convert.ToInt32(drp["Pride"]))
+                                {
+                                    case ePride.Dentist: // has showed a provider who has pride: Dentist
+                                        pridechar += "/"; break;
+                                    case ePride.Free1: // has showed a provider who has pride: Free1
+                                        pridechar += "•"; break;
+                                    case ePride.Free2: // has showed a provider who has pride: Free2
+                                        pridechar += "+"; break;
+                                    case ePride.Provider1: // has showed a provider who has pride: Provider1
+                                        pridechar += "*"; break;
+                                    case ePride.Provider2: // has showed a provider who has pride: Provider2
+                                        pridechar += "?"; break;
+                                }
+                                pridechar += drp["PeriodDuration"].ToString();
+
+                                // The parent row is changed in place, so several periods build up
+                                // one string on the same parent in the order they are enumerated.
+                                drb["Pride"] = (drb["Pride"]?.ToString() ?? "") + pridechar;
+
+                            }
+                            // Commits the edits made above so the data set has no pending changes.
+                            // The result is not used after this point in this handler.
+                            dsResult.AcceptChanges();
+                        }
+                        break;
+
+                    case "toolStripButtonSchema":
+                        if ((this.frmScheduler.SchedulerView == eSchedulerView.SchedulerTimeschema) ||
+                            (this.frmScheduler.SchedulerView == eSchedulerView.SchedulerWorkingHours))
+                        {
+                            this.frmScheduler.SchedulerView = eSchedulerView.SchedulerBookings;
+                        }
+                        else
+                        {
+                            // Bookings are unchecked before switching to the time-schema view.
+                            // Schema or working-hours views switch back to bookings.
+                            this.frmScheduler.chkScheduleBookings.Checked = false;
+                            this.frmScheduler.SchedulerView = eSchedulerView.SchedulerTimeschema;
+                        }
+                        break;
+
+                    case "toolStripButtonPersonal":
+                        _appGrid.ShowPersonalAppBook = !_appGrid.ShowPersonalAppBook;
+                        PopulateGrid(false, true, false);
+                        break;
+
+                    case "toolStripButtonClock":
+                        _appGrid.DisplayTimeLine = !_appGrid.DisplayTimeLine;
+                        _appGrid.Refresh();
+                        break;
+
+
+                    case "toolStripButtonWeek":
+                    case "toolStripButton1day": // day view
+                    case "toolStripButton2day":
+                    case "toolStripButton3day":
+                    case "toolStripButton4day":
+                    case "toolStripButton5day":
+                    case "toolStripButton6day":
+                    case "toolStripButton7day":
+                    case "toolStripButton8day":
+                    case "toolStripButton9day":
+                    case "toolStripButton10day":
+                    case "toolStripButton20day":
+                    case "toolStripButton30day":
+                        // The day count must be changed before the grid is repopulated so that the
+                        // new range is loaded.
+                        ChangeNoOfDays((ToolStripButton)e.ClickedItem);
+                        // Populate the grid
+                        PopulateGrid(false, false, false);
+                        break;
+
+                    case "toolStripButtonSearch":
+                        DisplaySearch();
+                        break;
+                    case "toolStripButtonCancelMovement":
+                        CancelMovement();
+                        break;
+
+                    case "toolStripButtonWaitingList":
+                        // Checked here is the state before this click, so an unchecked button
+                        // opens the waiting list.
+                        if (!((ToolStripButton)e.ClickedItem).Checked)
+                        {
+                            frmScheduler.splitMain.Panel2Collapsed = false;
+                            // The main pane takes four fifths of the form height. For example, a
+                            // height of 500 gives a splitter at 400.
+                            int workSpaceHeight = (frmScheduler.Height / 5) * 4;
+                            frmScheduler.splitMain.SplitterDistance = workSpaceHeight;
+                            GetWaitingList();
+
+                        }
+                        else
+                        {
+                            frmScheduler.splitMain.Panel2Collapsed = true;
+                        }
+                        break;
+
+
+                }
+            }
+        }
+
+        /// <summary>
+        /// Click predefined booking type.
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuPreDef_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpusMenuItem selected = (OpusMenuItem)sender;
+                // ItemData is inserted into the filter text. If no model matches, or no customer
+                // is selected, nothing happens.
+                DataRow[] drBookingModels = objUI.dsBookingModel.Tables["BookingModel"].Select("BookingModelID = " + selected.ItemData.ToString());
+                if (drBookingModels.Length > 0 && OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Customer))
+                {
+                    // Deceased patients cannot get new bookings. The warning is formatted with a
+                    // newline.
+                    if (OpusGlobal.Instance().ActiveCustomer.HasDeceased)
+                    {
+                        UserMessage.ShowWarning(string.Format(Properties.Resources.PatientIsDeceased_CantCreateBooking, Environment.NewLine));
+                        return;
+                    }
+                    DataRow selectedBookingModel = drBookingModels[0];
+                    string categoryGUID = "";
+                    // A null category becomes an empty GUID string. Duration and Description are
+                    // assumed to be non-null.
+                    if (selectedBookingModel["BookingCategory_GUID"] != DBNull.Value)
+                        categoryGUID = selectedBookingModel["BookingCategory_GUID"].ToString();
+
+                    bool autoInvoice = selected.AutoInvoice;
+                    NewBooking(sender, e, categoryGUID, Convert.ToInt32(selectedBookingModel["Duration"]), selectedBookingModel["Description"].ToString(), false, selectedBookingModel, autoInvoice);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Click predefined bookingblock type.
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuPreBlock_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpusMenuItem selected = (OpusMenuItem)sender;
+                DataRow[] drPreblockModels = objUI.dsPreblockModel.Tables["PreblockModel"].Select("PreblockModelID = " + selected.ItemData.ToString());
+                // If the model id is unknown, the click is ignored.
+                if (drPreblockModels.Length > 0)
+                {
+                    DataRow selectedBookingModel = drPreblockModels[0];
+                    NewPreblock(sender, e, selectedBookingModel);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Show calendar select date for starting day
+        /// </summary>
+        private void Calendar_DateSelected(object sender, EventArgs e)
+        {
+            // The picked date is only the request. After population, startingDate is reset to the
+            // grid's first column date, which may differ.
+            startingDate = ((OpusMonthCalendar)this.frmScheduler.monthCalendar1).SelectionStart;
+            ((OpusMonthCalendar)this.frmScheduler.monthCalendar1).Visible = false;
+            PopulateGrid(true, false, false);
+            startingDate = _appGrid.Columns[0].Date.Date;
+        }
+
+        /// <summary>
+        /// Set to today and populate grid
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuToDay_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                startingDate = System.DateTime.Now;
+                PopulateGrid(false, false, false);
+                // Realigns startingDate to the first column the grid actually shows, with the time
+                // part dropped.
+                startingDate = _appGrid.Columns[0].Date.Date;
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+    }
+}

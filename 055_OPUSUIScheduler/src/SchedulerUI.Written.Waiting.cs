@@ -1,0 +1,87 @@
+// Left out with the members it calls: what SchedulerUI.Written.cs would do once the handlers below build (each waits
+// in a SchedulerUI.N.Waiting.cs piece, see the project file): reading the shown days anew from the database
+// (PopulateGrid, waiting for the facade's booking conversion), and the subscriptions of the waiting handlers.
+using System;
+using OPUS.Global;
+using OPUS.UI.General;
+
+namespace OPUS.UI.Scheduler
+{
+    public partial class SchedulerUI : BaseUI
+    {
+        /// <summary>Reloads the shown days from the database (the refresh timer, the form's refresh, a saved move).</summary>
+        private void RefreshForm(object sender, EventArgs e)
+        {
+            PopulateGrid(true, true, false);
+        }
+
+        /// <summary>The rest of WireForm: the form's events whose handlers wait, and the facade's and OpusGlobal's events.</summary>
+        private void WireFormWaiting()
+        {
+            frmScheduler f = frmScheduler;
+            f.Form_Closed += Form_Closed;
+            f.PopupTimeSlotMenu += PopupTimeSlotMenu;
+            f.ToolBar_ButtonClick += ToolBar_ButtonClick;
+            f.Calendar_DateSelected += Calendar_DateSelected;
+            f.OpenBooking += OpenBooking;
+            f.RepeatPreBlock += RepeatPreBlock;
+            f.OpenNewBooking += OpenNewBooking;
+            f.Colour_Click += Colour_Click;
+            f.ButtonPlanner_Click += ButtonPlanner_Click;
+            f.Planner_Changed += Planner_Changed;
+            f.Form_KeyUp += Form_KeyUp;
+            f.ActivatePatient += ActivatePatient;
+            f.BeforeDragDrop += BeforeDragDrop;
+            f.DragCompleted += DragCompleted;
+            f.DragOutsideCompleted += DragOutsideCompleted;
+            f.GridSelectionChanged += GridSelectionChanged;
+            f.DoubleClickInGridArea += DoubleClickInGridArea;
+            f.BookingTextEditCompleted += BookingTextEditCompleted;
+            f.CreateOrDeleteThankYouForVisitingSms += CreateOrDeleteThankYouForVisitingSms;
+            f.SalesOfferSms += SalesOfferSms;
+            f.EditPreDef += EditPreDef_Click;
+            f.PrintAbsentee += PrintAbsentee;
+            f.EditPreBlock += EditPreBlock_Click;
+            f.DeletePreBlock += DeletePreblock_Click;
+            f.DeletePreBlockSerie += DeletePreblockSerie_Click;
+            f.SwitchPlanner += SwitchPlanner_Click;
+            f.SearchFreeBlock += SearchFreeBlock;
+            f.OpenPlannerNote += OpenPlannerNote;
+            f.DeleteBooking += DeleteBooking;
+            f.Form_Refresh += RefreshForm;
+            f.ProviderSetting_Click += cmdProviderSetting_Click;
+            f.MovePatient += MovePatient;
+            f.MoveClinic += MoveClinic;
+            f.MoveAllPatient += MoveAllPatient;
+            f.MoveAllClinic += MoveAllClinic;
+            f.MoveIncorrect += MoveIncorrect;
+            f.MoveDay += MoveDay;
+            f.MoveWorkingHour += MoveWorkingHour;
+            f.MoveDayWorkingHour += MoveDayWorkingHour;
+            f.WaitingList_InitializeRow += gridWaitingList_InitializeRow;
+            f.WaitingList_MouseDown += gridWaitingList_MouseDown;
+            f.Repeat += Repeat;
+            f.RepeatNotWeekend += RepeatNotWeekend;
+            f.RepeatWeek += cmdRepeatWeek;
+            f.DeleteWeek += cmdDeleteWeek;
+            f.SchemaBatch_MouseDown += lstSchemaBatch_MouseDown;
+            f.ToDay_Click += mnuToDay_Click;
+            f.MenuItemPrintScheduler += PrintScheduler;
+            f.SetSchedulerView += SetView;
+            f.SendSMSReminder += mnuSendSMSReminder_Click;
+            f.SendSMS += mnuSendSMS_Click;
+            f.SendEmailReminder += mnuSendEmailReminder_Click;
+            OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
+            OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
+            OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
+            _objUI.FindBooking += FindBooking;
+            frmScheduler.Closed += delegate
+            {
+                OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
+                OpusGlobal.Instance().ActiveCustomerChanged -= ActorChanged;
+                OpusGlobal.Instance().RefreshSchedulerForms -= opusGlobal_RefreshSchedulerForms;
+                _objUI.FindBooking -= FindBooking;
+            };
+        }
+    }
+}

@@ -1,0 +1,148 @@
+// Written: the piece of SchedulerUI that holds its fields, its constructors and the few members its pieces call
+// and that stood nowhere in the first commit (SetPermissions, RefreshForm). Worked out from the uses: UIScheduler's
+// GetSchedulerForm opens the book with new SchedulerUI(this, mdiParentSize).frm, the grid's Ctrl+E makes a
+// SchedulerUI() and changes its date, and the pieces read and set the fields below. frmScheduler hands each user
+// action on through its events; the constructor subscribes the pieces' handlers to them.
+using System;
+using System.Data;
+using System.Drawing;
+using System.Windows.Forms;
+using OPUS.Global;
+using OPUS.Main;
+using OPUS.UI.General;
+
+namespace OPUS.UI.Scheduler
+{
+    public partial class SchedulerUI : BaseUI
+    {
+        // The form, its grid and the facade that holds the data (the pieces call the facade objUI and _objUI).
+        private frmScheduler frmScheduler;
+        private OpusAppGrid _appGrid;
+        private UIScheduler _objUI;
+        private Size mdiParentSize;
+        private Rectangle _rectangleClient;
+
+        // The shown days: the first date, how many, and whether the view is the work week (from Monday).
+        private DateTime startingDate = DateTime.Today;
+        private int _noOfDaysVisible = 5;
+        private bool _workWeek;
+        private string _showNoOfDaysButton;
+
+        private TimeSlot _selectedTimeSlot;
+        private TimeSlots _selectedBookings = new TimeSlots();
+        private int _lastPlannerID;
+        private DataRowCollection _plannerRows;
+        private bool _loadingData;
+        private bool _activatedFormFirstTime;
+        private bool hasPermissionToEditPreblock;
+        private Timer timer;
+        private OPUS.UI.Main.Communication.ComTemplateMgr _communicationTemplateManager;
+
+        // The free-time search's window.
+        private DateTime _searchFromDate;
+        private DateTime _searchToDate;
+
+        // Which list a right click came from (1 = the row under the mouse), and the ghost booking clicked in the waiting list.
+        private int _menuWLIndex;
+        private int _menuSBIndex;
+        private int _ghostBookingID;
+
+        // The move commands of the booking menu (move the patient, the clinic, a wrong booking, or all of them).
+        private bool _moveAll;
+        private bool _movingPatient;
+        private bool _movingClinic;
+        private bool _movingIncorrect;
+        // A move of all bookings: the message filter and the overlays shown while dragging.
+        private MoveAllMouseFilter _moveAllDragFilter;
+        private DropBlockOverlay _moveAllOverlay;
+        private DropBlockOverlay _dropBlockOverlay;
+
+        // The waiting list (ghost bookings) shown beside the grid; set until its grid is laid out the first time.
+        private DataSet _dsWaitingList;
+        private bool _initWaitingList = true;
+
+        // The checked items of the grid menus (row height, minutes per row, first and last shown time).
+        private ToolStripMenuItem _mnuRowHeightChecked;
+        private ToolStripMenuItem _mnuTimeChecked;
+        private ToolStripMenuItem _mnuTimeStartChecked;
+        private ToolStripMenuItem _mnuTimeEndChecked;
+
+        // Texts that Translate reads.
+        private string _resRowHeight;
+        private string _resMinutesPerRow;
+        private string _resStartTime;
+        private string _resEndTime;
+        private string _resNotValidResourceForEmployee;
+        private string _resCopyPersonalWorkingHourError;
+        private string _resCopyBookingPersonalError;
+        private string _resMovePersonalBookingError;
+        private string _resMoveDeletedBookingError;
+        private string _resResizePersonalBookingError;
+        private string _resResizeCommonBookingError;
+        private string _resResizePersonalWorkingHourError;
+        private string _resSelectEmployeeFailed;
+
+        /// <summary>A controller without a form (the grid's Ctrl+E); IniPlannerDates makes the facade when it needs one.</summary>
+        public SchedulerUI()
+        {
+        }
+
+        /// <summary>
+        /// The appointment book of the facade objUI, its form sized to the main window's client area.
+        /// </summary>
+        public SchedulerUI(UIScheduler objUI, Size mdiParentSize)
+        {
+            _objUI = objUI;
+            this.mdiParentSize = mdiParentSize;
+            _rectangleClient = new Rectangle(Point.Empty, mdiParentSize);
+            Translate();
+
+            frmScheduler = new frmScheduler(_objUI, mdiParentSize);
+            frm = frmScheduler;
+            _appGrid = frmScheduler.opusAppGrid;
+            WireForm();
+
+            SetPermissions(OpusGlobal.Instance());
+            LoadEmployees();
+            LoadSchemaBatch();
+            // The shown days (from Monday while no planner is chosen) make the grid's columns.
+            IniPlannerDates(null, null, false);
+        }
+
+        /// <summary>The facade, under the name most pieces use.</summary>
+        internal UIScheduler objUI
+        {
+            get { return _objUI; }
+        }
+
+        /// <summary>
+        /// Subscribes the handlers of the pieces to the form's events (one handler each, by name). The handlers that
+        /// wait, and the facade's and OpusGlobal's events, are subscribed in WireFormWaiting (SchedulerUI.Written.Waiting.cs).
+        /// </summary>
+        private void WireForm()
+        {
+            frmScheduler f = frmScheduler;
+            f.PopupTimeMenu += PopupTimeMenu;
+            f.MouseUpInGridArea += MouseUpInGridArea;
+            f.Calendar_Leave += Calendar_Leave;
+            f.RepeatBooking += RepeatBooking;
+            f.DragOver += DragOver;
+            f.DragOverOutside += DragOverOutside;
+            f.BeforeResizeBooking += BeforeResizeBooking;
+            f.BookingResizing += BookingResizing;
+            f.DoubleClickVirtualBooking += DoubleClickVirtualBooking;
+            f.Form_Activated += Form_Activated;
+            f.EditViewPreblock += EditViewPreblock_Click;
+            f.LstEmployee_DrawItem += listViewBookingCategory_DrawItem;
+            f.WaitingList_InitializeLayout += gridWaitingList_InitializeLayout;
+            f.RegisterBooking_Click += RegisterBooking_Click;
+            f.SchemaBatchRestore_Click += mnuSchemaBatchRestore_Click;
+        }
+
+        /// <summary>The user's rights that the menus read: preblock models of type 7 need the right to change preblocks.</summary>
+        private void SetPermissions(OpusGlobal opusGlobal)
+        {
+            hasPermissionToEditPreblock = opusGlobal.Permission.HasAccess(Entity.PreblockModel, Permission.Update);
+        }
+    }
+}
