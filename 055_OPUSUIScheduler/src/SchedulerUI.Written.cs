@@ -105,8 +105,10 @@ namespace OPUS.UI.Scheduler
             SetPermissions(OpusGlobal.Instance());
             LoadEmployees();
             LoadSchemaBatch();
-            // The shown days (from Monday while no planner is chosen) make the grid's columns.
+            // The shown days (from Monday while no planner is chosen) and the planner's resources make the grid's
+            // columns, as PopulateGrid lays them before it fills in the bookings.
             IniPlannerDates(null, null, false);
+            _appGrid.Resources = _objUI.resources;
         }
 
         /// <summary>The facade, under the name most pieces use.</summary>

@@ -222,5 +222,53 @@ namespace UIScheduler.Tests
             Assert.True(found(Day.AddDays(1).AddHours(9), 3));
             Assert.True(found(Day.AddHours(9), 0));
         }
+
+        // SchedulerUI lays the shown days out from its first date (IniPlannerDates): without a planner the view starts on
+        // the Monday of that week and shows the chosen number of days in a row, and the facade's display range is the
+        // first and last of them.
+        static OPUS.UI.Scheduler.UIScheduler LayDays(SchedulerUI ui, OpusAppGrid grid, DateTime first, int days, OPUS.Data.Scheduler.PlannerDS.PlannerRow planner)
+        {
+            OPUS.UI.Scheduler.UIScheduler facade = NewFacade();
+            facade.GetType().GetField("_drPlanner", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(facade, planner);
+            SetField(ui, "_objUI", facade);
+            SetField(ui, "_appGrid", grid);
+            SetField(ui, "startingDate", first);
+            SetField(ui, "_noOfDaysVisible", days);
+            typeof(SchedulerUI).GetMethod("IniPlannerDates", BindingFlags.Instance | BindingFlags.NonPublic)
+                .Invoke(ui, new object[] { null, null, false });
+            return facade;
+        }
+
+        [Fact]
+        public void ShownDaysStartOnMondayWithoutAPlanner()
+        {
+            SchedulerUI ui = new SchedulerUI();
+            OpusAppGrid grid = new OpusAppGrid();
+            OPUS.UI.Scheduler.UIScheduler facade = LayDays(ui, grid, new DateTime(2026, 12, 17, 10, 30, 0), 5, null);
+
+            Assert.Equal(5, grid.Dates.Count);
+            for (int i = 0; i < 5; i++)
+                Assert.Equal(new DateTime(2026, 12, 14).AddDays(i), grid.Dates[i].Date);
+            Assert.Equal(new DateTime(2026, 12, 14), facade.GetType().GetProperty("displayFromDate", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(facade));
+            Assert.Equal(new DateTime(2026, 12, 18), facade.GetType().GetProperty("displayToDate", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(facade));
+        }
+
+        // With a planner whose weekday mask is set, only the days of the mask are shown, from the first date on.
+        [Fact]
+        public void PlannerShowsOnlyTheDaysOfItsWeekdayMask()
+        {
+            OPUS.Data.Scheduler.PlannerDS ds = new OPUS.Data.Scheduler.PlannerDS();
+            OPUS.Data.Scheduler.PlannerDS.PlannerRow planner = ds.Planner.NewPlannerRow();
+            planner.ShowWhenEmpWorks = false;
+            planner.ShowWeekDay = (short)(OpusWeekDay.Monday | OpusWeekDay.Wednesday | OpusWeekDay.Friday);
+            ds.Planner.Rows.Add(planner);
+
+            SchedulerUI ui = new SchedulerUI();
+            OpusAppGrid grid = new OpusAppGrid();
+            LayDays(ui, grid, new DateTime(2026, 12, 15), 4, planner);
+
+            Assert.Equal(new[] { new DateTime(2026, 12, 16), new DateTime(2026, 12, 18), new DateTime(2026, 12, 21), new DateTime(2026, 12, 23) },
+                new[] { grid.Dates[0].Date, grid.Dates[1].Date, grid.Dates[2].Date, grid.Dates[3].Date });
+        }
     }
 }
