@@ -513,6 +513,7 @@ namespace OPUS.Main
             this.mnuAppointmentBook1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.T | System.Windows.Forms.Keys.Control)));
             this.mnuAppointmentBook1.Size = new System.Drawing.Size(216, 22);
             this.mnuAppointmentBook1.Text = "Appointment Book";
+            this.mnuAppointmentBook1.Click += new System.EventHandler(this.mnuAppointmentBook1_Click);
             // toolStripSeparator2
             this.toolStripSeparator2.Name = "toolStripSeparator2";
             this.toolStripSeparator2.Size = new System.Drawing.Size(213, 6);

@@ -414,19 +414,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'eSchedulerView' does not contain a definition for 'TreatmentSheet'
-        private void mnuAppointmentBook1_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenScheduler(eSchedulerView.TreatmentSheet, false);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: The name 'OpenInvoice' does not exist in the current context
         private void mnuPlannedTreatmentInvoicing_Click(object sender, System.EventArgs e)
         {

@@ -364,6 +364,17 @@ namespace OPUS.Main
         #region mnuRegCard_Click
         #endregion
         #region mnuAppointmentBook1_Click
+        private void mnuAppointmentBook1_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenScheduler(eSchedulerView.TreatmentSheet, false);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
         #endregion
         #region mnuInvoicePayment_Click_1
         private void mnuInvoicePayment_Click_1(object sender, EventArgs e)

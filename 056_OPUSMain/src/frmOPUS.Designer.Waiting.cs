@@ -21,8 +21,6 @@ namespace OPUS.Main
             this.mnuHealthDeclaration1.Click += new System.EventHandler(this.mnuHealthDeclaration1_Click);
             // line 515
             this.mnuDentalRecord1.Click += new System.EventHandler(this.mnuDentalRecord1_Click);
-            // line 521
-            this.mnuAppointmentBook1.Click += new System.EventHandler(this.mnuAppointmentBook1_Click);
             // line 557
             this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 575

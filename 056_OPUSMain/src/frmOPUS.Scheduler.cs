@@ -27,5 +27,19 @@ namespace OPUS.Main
 				return _objUIScheduler;
 			}
 		}
+
+		// Written from its callers: the Appointment Book menu (mnuAppointmentBook1_Click) and the other menus of the
+		// first commit call OpenScheduler(view, false); it stands nowhere. It opens the book of the facade
+		// (UIScheduler.GetSchedulerForm, sized to this window's client area) as a child window; the flag is the form's
+		// IsStartedFromElderix. The book opens in its own view, and is switched only to another one.
+		private void OpenScheduler(eSchedulerView schedulerView, bool isStartedFromElderix)
+		{
+			Refresh();
+			OPUS.UI.Scheduler.frmScheduler frm = (OPUS.UI.Scheduler.frmScheduler)ObjUIScheduler.GetSchedulerForm(this.ClientSize);
+			frm.IsStartedFromElderix = isStartedFromElderix;
+			OpenForm(frm, true);
+			if (frm.SchedulerView != schedulerView)
+				frm.SchedulerView = schedulerView;
+		}
     }
 }

@@ -26,6 +26,8 @@ namespace OPUS.Main
         // 055's SchedulerUI names the working-hours view and the schedule's bookings view after another version.
         WorkHours = WorkingHours,
         SchedulerWorkingHours = WorkingHours,
-        SchedulerBookings = ScheduleBookings
+        SchedulerBookings = ScheduleBookings,
+        // 056's Appointment Book menu (mnuAppointmentBook1) opens the book itself under this name.
+        TreatmentSheet = Scheduler
     }
 }
