@@ -1,8 +1,8 @@
-// Written: the piece of SchedulerUI that holds its fields, its constructors and the few members its pieces call
-// and that stood nowhere in the first commit (SetPermissions, RefreshForm). Worked out from the uses: UIScheduler's
-// GetSchedulerForm opens the book with new SchedulerUI(this, mdiParentSize).frm, the grid's Ctrl+E makes a
-// SchedulerUI() and changes its date, and the pieces read and set the fields below. frmScheduler hands each user
-// action on through its events; the constructor subscribes the pieces' handlers to them.
+// Written: the piece of SchedulerUI that holds its fields, its constructors and what its pieces call and stood
+// nowhere in the first commit (SetPermissions here; RefreshForm, which waits, in SchedulerUI.Written.Waiting.cs).
+// Worked out from the uses: UIScheduler's GetSchedulerForm opens the book with new SchedulerUI(this, mdiParentSize).frm,
+// the grid's Ctrl+E makes a SchedulerUI() and changes its date, and the pieces read and set the fields below.
+// frmScheduler hands each user action on through its events; the constructor subscribes the built handlers to them.
 using System;
 using System.Data;
 using System.Drawing;
@@ -82,7 +82,7 @@ namespace OPUS.UI.Scheduler
         private string _resResizePersonalWorkingHourError;
         private string _resSelectEmployeeFailed;
 
-        /// <summary>A controller without a form (the grid's Ctrl+E); IniPlannerDates makes the facade when it needs one.</summary>
+        /// <summary>A controller without a form or a facade (the grid's Ctrl+E makes one and changes its date).</summary>
         public SchedulerUI()
         {
         }
