@@ -3,10 +3,10 @@
 //   private void bookingMI_Click(object sender, EventArgs e)  --  CS0246: The type or namespace name 'OpusPatient' could not be found
 //   private OpusContextMenu GetPopupWorkPeriodMenu(WorkingHour workingHour)  --  CS0117: 'eWorkingHourStatus' does not contain a definition for 'Planned'
 //   private void HideControls(bool visible)  --  CS0117: 'PlannerSettings' does not contain a definition for 'UseClassicWorkHoursView'
-//   private void cmdProviderSetting_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerEmployee'
 //   private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayIconsOnBooking'
-//   private void mnuPreDef_Click(object sender, EventArgs e)  --  CS0103: The name 'NewBooking' does not exist in the current context
+//   private void cmdProviderSetting_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerEmployee'
 //   private void mnuPreBlock_Click(object sender, EventArgs e)  --  CS0103: The name 'NewPreblock' does not exist in the current context
+//   private void mnuPreDef_Click(object sender, EventArgs e)  --  CS0103: The name 'NewBooking' does not exist in the current context
 //   private void Calendar_DateSelected(object sender, EventArgs e)  --  CS0103: The name 'PopulateGrid' does not exist in the current context
 //   private void mnuToDay_Click(object sender, EventArgs e)  --  CS0103: The name 'PopulateGrid' does not exist in the current context
 using System;
@@ -150,16 +150,6 @@ namespace OPUS.UI.Scheduler
             this.frmScheduler.toolStripButtonWaitingList.Visible = visible;
             this.frmScheduler.toolStripDropDownButtonColour.Visible = visible;
             this.frmScheduler.toolStripSeparator4.Visible = visible;
-        }
-
-        /// <summary>
-        /// Changes view to "plannersetting"
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void cmdProviderSetting_Click(object sender, EventArgs e)
-        {
-            objUI.OpenPlannerEmployee(this.frmScheduler, OpusGlobal.Instance().ActiveEmployee.ActorID);
         }
 
         /// <summary>
@@ -373,6 +363,40 @@ namespace OPUS.UI.Scheduler
         }
 
         /// <summary>
+        /// Changes view to "plannersetting"
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void cmdProviderSetting_Click(object sender, EventArgs e)
+        {
+            objUI.OpenPlannerEmployee(this.frmScheduler, OpusGlobal.Instance().ActiveEmployee.ActorID);
+        }
+
+        /// <summary>
+        /// Click predefined bookingblock type.
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuPreBlock_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpusMenuItem selected = (OpusMenuItem)sender;
+                DataRow[] drPreblockModels = objUI.dsPreblockModel.Tables["PreblockModel"].Select("PreblockModelID = " + selected.ItemData.ToString());
+                // If the model id is unknown, the click is ignored.
+                if (drPreblockModels.Length > 0)
+                {
+                    DataRow selectedBookingModel = drPreblockModels[0];
+                    NewPreblock(sender, e, selectedBookingModel);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
         /// Click predefined booking type.
         /// </summary>
         /// <param name="sender"></param>
@@ -403,30 +427,6 @@ namespace OPUS.UI.Scheduler
 
                     bool autoInvoice = selected.AutoInvoice;
                     NewBooking(sender, e, categoryGUID, Convert.ToInt32(selectedBookingModel["Duration"]), selectedBookingModel["Description"].ToString(), false, selectedBookingModel, autoInvoice);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        /// <summary>
-        /// Click predefined bookingblock type.
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void mnuPreBlock_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpusMenuItem selected = (OpusMenuItem)sender;
-                DataRow[] drPreblockModels = objUI.dsPreblockModel.Tables["PreblockModel"].Select("PreblockModelID = " + selected.ItemData.ToString());
-                // If the model id is unknown, the click is ignored.
-                if (drPreblockModels.Length > 0)
-                {
-                    DataRow selectedBookingModel = drPreblockModels[0];
-                    NewPreblock(sender, e, selectedBookingModel);
                 }
             }
             catch (Exception ex)

@@ -44,7 +44,5 @@ namespace OPUS.UI.Scheduler
 
 
 		#endregion Event
-
-
 	}
 }

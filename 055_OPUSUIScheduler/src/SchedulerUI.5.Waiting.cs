@@ -2,16 +2,15 @@
 // Moved unchanged from SchedulerUI.5.cs; each member with its first error:
 //   private void IniPlannerSettings(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'ColorToDisplay'
 //   private void SetMenuStartEndTimes(object sender, EventArgs e)  --  CS0029: Cannot implicitly convert type 'System.DateTime' to 'int'
-//   public void ButtonPlanner_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerDialog'
 //   private void Form_KeyUp(object sender, KeyEventArgs e)  --  CS0117: 'Permission' does not contain a definition for 'Money'
 //   private void Colour_Click(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayPride'
-//   private void ActivatePatient(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'ActivatePatient'
-//   private void BeforeDragDrop(object sender, OpusAppDragEventArgs e)  --  CS0117: 'eBookingStatus' does not contain a definition for 'normal'
 //   private void DragCompleted(object sender, OpusAppDropEventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'CompleteMovement'
 //   private void DragOutsideCompleted(object sender, OpusAppDropEventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'CompleteMovement'
 //   private void CompleteWorkingHourMovement(object sender, OpusAppDropEventArgs e)  --  CS0117: 'WorkPeriodDataSelection' does not contain a definition for 'Normal'
 //   private static List<int> GetSmsTypesInNewBookings()  --  CS0117: 'SMS_Type' does not contain a definition for 'FirstReminder'
 //   private static void UpdateMovedBookingsBatchHistory(Booking originalBooking, long _newBook  --  CS0117: 'DeliveryMessageType' does not contain a definition for 'SMS'
+//   public void ButtonPlanner_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerDialog'
+//   private void ActivatePatient(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'ActivatePatient'
 //   private void SetMenuRowHeightChecked(object sender, EventArgs e)  --  CS0103: The name 'mnuXheight_Click' does not exist in the current context
 //   public void ShowPlanner(object sender, EventArgs e)  --  CS0103: The name 'IniPlannerSettings' does not exist in the current context
 //   private static ArrayList CreateSmsFromOldBooking(long newBookingID, Booking droppedBooking  --  CS0103: The name 'GetSmsTypesInNewBookings' does not exist in the current context
@@ -186,17 +185,6 @@ namespace OPUS.UI.Scheduler
         }
 
         /// <summary>
-        /// Opens the planner dialog and reloads the planners
-        /// </summary>
-        public void ButtonPlanner_Click(object sender, EventArgs e)
-        {
-            this._objUI.OpenPlannerDialog();
-            // Planners are reloaded after the dialog because it may have added, renamed or removed
-            // planners.
-            IniPlanners();
-        }
-
-        /// <summary>
         /// Form_KeyUp
         /// </summary>
         /// <param name="sender">Sender</param>
@@ -358,68 +346,6 @@ namespace OPUS.UI.Scheduler
                     _appGrid.DisplayColumnFooter = true;
                     _appGrid.ColorToDisplay = eColorToDisplay.ctdMoney;
                     this.frmScheduler.mnuColourMoney.Checked = true;
-                }
-            }
-        }
-
-        /// <summary>
-        /// ActivatePatient
-        /// </summary>
-        private void ActivatePatient(object sender, EventArgs e)
-        {
-            // The selected slot is cast to Booking, so this handler expects a booking to be
-            // selected.
-            objUI.ActivatePatient(sender, (Booking)_selectedTimeSlot);
-            // de-select the booking
-            _appGrid.UnSelectBooking();
-            _appGrid.ResetBlocking();
-        }
-
-        /// <summary>
-        /// BeforeDragDrop
-        /// </summary>
-        private void BeforeDragDrop(object sender, OpusAppDragEventArgs e)
-        {
-            if (e.TimeSlot is WorkingHour)
-            {
-                // With Ctrl held the drag is a copy. Working hours in employee columns may be
-                // moved but not copied.
-                if (((WorkingHour)e.TimeSlot).Column.IsEmployee && e.Control)
-                {
-                    // It is not possible to copy Personal Working Hours
-                    OPUS.UI.General.UserMessage.ShowWarning(this.frmScheduler, _resCopyPersonalWorkingHourError);
-                    e.Cancel = true;
-                }
-            }
-            else if (e.TimeSlot is Booking)
-            {
-                var booking = (Booking)e.TimeSlot;
-                
-                // Virtual bookings can be neither copied nor moved. The message shown depends only
-                // on whether Ctrl is held.
-                if (booking.Virtual)
-                {
-                    // It is not possible to copy or move Personal Bookings
-                    if (e.Control)
-                    {
-                        OPUS.UI.General.UserMessage.ShowWarning(this.frmScheduler, _resCopyBookingPersonalError);
-                    }
-                    else
-                    {
-                        OPUS.UI.General.UserMessage.ShowWarning(this.frmScheduler, _resMovePersonalBookingError);
-                    }
-
-                    e.Cancel = true;
-                }
-
-                // A booking whose status is not normal cannot be moved but can still be copied
-                // with Ctrl. Both checks can cancel the same drag.
-                if (booking.Status != eBookingStatus.normal && !e.Control)
-                {
-                    // It is not possible to move bookings that are not normal
-                    OPUS.UI.General.UserMessage.ShowWarning(this.frmScheduler, _resMoveDeletedBookingError);
-
-                    e.Cancel = true;
                 }
             }
         }
@@ -758,6 +684,30 @@ namespace OPUS.UI.Scheduler
                 newLnkBookingNotification.Tables["lnkBookingNotification"].Rows.Add(new object[] { _newBookingID, curAppointmentNotificationBatch_ID, null, null, null, 0 });
             }
             OpusGlobal.Instance().SchedulerWebService.UpdateLnkBookingNotification(newLnkBookingNotification);
+        }
+
+        /// <summary>
+        /// Opens the planner dialog and reloads the planners
+        /// </summary>
+        public void ButtonPlanner_Click(object sender, EventArgs e)
+        {
+            this._objUI.OpenPlannerDialog();
+            // Planners are reloaded after the dialog because it may have added, renamed or removed
+            // planners.
+            IniPlanners();
+        }
+
+        /// <summary>
+        /// ActivatePatient
+        /// </summary>
+        private void ActivatePatient(object sender, EventArgs e)
+        {
+            // The selected slot is cast to Booking, so this handler expects a booking to be
+            // selected.
+            objUI.ActivatePatient(sender, (Booking)_selectedTimeSlot);
+            // de-select the booking
+            _appGrid.UnSelectBooking();
+            _appGrid.ResetBlocking();
         }
 
         /// <summary>

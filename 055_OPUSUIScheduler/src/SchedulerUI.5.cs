@@ -197,5 +197,60 @@ namespace OPUS.UI.Scheduler
 
  
         #endregion Events
+
+
+
+
+
+
+
+        /// <summary>
+        /// BeforeDragDrop
+        /// </summary>
+        private void BeforeDragDrop(object sender, OpusAppDragEventArgs e)
+        {
+            if (e.TimeSlot is WorkingHour)
+            {
+                // With Ctrl held the drag is a copy. Working hours in employee columns may be
+                // moved but not copied.
+                if (((WorkingHour)e.TimeSlot).Column.IsEmployee && e.Control)
+                {
+                    // It is not possible to copy Personal Working Hours
+                    OPUS.UI.General.UserMessage.ShowWarning(this.frmScheduler, _resCopyPersonalWorkingHourError);
+                    e.Cancel = true;
+                }
+            }
+            else if (e.TimeSlot is Booking)
+            {
+                var booking = (Booking)e.TimeSlot;
+                
+                // Virtual bookings can be neither copied nor moved. The message shown depends only
+                // on whether Ctrl is held.
+                if (booking.Virtual)
+                {
+                    // It is not possible to copy or move Personal Bookings
+                    if (e.Control)
+                    {
+                        OPUS.UI.General.UserMessage.ShowWarning(this.frmScheduler, _resCopyBookingPersonalError);
+                    }
+                    else
+                    {
+                        OPUS.UI.General.UserMessage.ShowWarning(this.frmScheduler, _resMovePersonalBookingError);
+                    }
+
+                    e.Cancel = true;
+                }
+
+                // A booking whose status is not normal cannot be moved but can still be copied
+                // with Ctrl. Both checks can cancel the same drag.
+                if (booking.Status != eBookingStatus.normal && !e.Control)
+                {
+                    // It is not possible to move bookings that are not normal
+                    OPUS.UI.General.UserMessage.ShowWarning(this.frmScheduler, _resMoveDeletedBookingError);
+
+                    e.Cancel = true;
+                }
+            }
+        }
     }
 }

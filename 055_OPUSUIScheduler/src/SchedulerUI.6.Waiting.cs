@@ -2,22 +2,22 @@
 // Moved unchanged from SchedulerUI.6.cs; each member with its first error:
 //   private void GridSelectionChanged(object sender,OpusAppGridEventArgs e)  --  CS0117: 'eSchedulerView' does not contain a definition for 'ResourceWeekView'
 //   private void DoubleClickInGridArea(object sender,OpusAppGridEventArgs e)  --  CS0117: 'eSchedulerView' does not contain a definition for 'ResourceWeekView'
-//   private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'SaveBooking'
 //   private void ChangeNoOfDays(ToolStripButton tbButton)  --  CS0117: 'eSchedulerView' does not contain a definition for 'ResourceWeekView'
-//   private void EditPreDef_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBookingModel'
-//   private void OpenPlannerNote(object sender,OpusAppMouseEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerNote'
 //   public bool BookSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid Boo  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
 //   private bool frmSearch_BookSearchedTime(object sender)  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
 //   private bool SearchFreeBlock(object sender, OpusSearchBookingEventArgs e)  --  CS0266: Cannot implicitly convert type 'int' to 'byte'. An explicit conversion exists
-//   private void DeleteBooking(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeleteBooking'
 //   private void PrintAbsentee(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'PrintAbsenteeLetter'
 //   private void DeletePreblock_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblock'
 //   private void DeletePreblockSerie_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblockSerie'
+//   private void Form_Closed(object sender, System.EventArgs e)  --  CS0103: The name 'RefreshForm' does not exist in the current context
+//   private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'SaveBooking'
+//   private void EditPreDef_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBookingModel'
+//   private void OpenPlannerNote(object sender,OpusAppMouseEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerNote'
+//   private void DeleteBooking(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeleteBooking'
 //   private void DisplaySearch()  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private bool FreeAppmtBlockSearched(object sender, OpusSearchBookingEventArgs e)  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private void SwitchPlanner_Click(object sender, System.EventArgs e)  --  CS0103: The name 'SetPlanner' does not exist in the current context
 //   public bool ShowSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid Boo  --  CS0103: The name 'ChangeDate' does not exist in the current context
-//   private void Form_Closed(object sender, System.EventArgs e)  --  CS0103: The name 'RefreshForm' does not exist in the current context
 using System;
 using System.Data;
 using System.Windows.Forms;
@@ -82,21 +82,6 @@ namespace OPUS.UI.Scheduler
 					OpenNewBooking(sender);
 				}
 			}
-		}
-
-		private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)
-		{
-			Booking booking = (Booking)e.TimeSlot;
-			Cursor.Current = Cursors.WaitCursor;
-			ArrayList al = new ArrayList();
-			al.Add(booking);
-
-			// Saves only this booking, then reloads the bookings so the grid shows the stored
-			// text.
-			objUI.SaveBooking(frmScheduler, al, null, false, false, false, _objUI.dsSchedulerBooking, true, true, false, false); 
-		
-			PopulateBookings(true,true,false);
-			Cursor.Current = Cursors.Default;
 		}
 
 		private void ChangeNoOfDays(ToolStripButton tbButton)
@@ -189,23 +174,6 @@ namespace OPUS.UI.Scheduler
 				_appGrid.ResetBlocking();
 				_appGrid.Refresh();
 			}
-		}
-
-		private void EditPreDef_Click(object sender, System.EventArgs e)
-		{
-			_objUI.OpenBookingModel(frmScheduler);
-			_objUI.GetBookingModelDynamic();
-			IniInsertMenu();
-		}
-
-		private void OpenPlannerNote(object sender,OpusAppMouseEventArgs e)
-		{
-			_objUI.OpenPlannerNote(e.Column.PlannerNoteID,e.Column.Date,e.Column.Resource);
-			// Reloads notes for one month on each side of the displayed range, matching what the
-			// view may show.
-			_objUI.GetBookingPlannerNoteDynamic(_objUI.displayFromDate.AddMonths(-1),_objUI.displayToDate.AddMonths(1),OpusGlobal.Instance().ActiveEmployee.ActorID);
-			PopulatePlannerNotes();
-			_appGrid.Invalidate();
 		}
 
 		public bool BookSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid BookingCategoryGUID)
@@ -516,16 +484,6 @@ namespace OPUS.UI.Scheduler
 			return true;
 		}
 
-		private void DeleteBooking(object sender, System.EventArgs e)
-		{
-			// After deleting, the selection and blocking are cleared so no menu acts on the
-			// removed slot.
-			objUI.DeleteBooking(frmScheduler, (Booking)_selectedTimeSlot, _objUI.dsSchedulerBooking, false);
-			_selectedTimeSlot = null;
-			_appGrid.UnSelectBooking();
-			_appGrid.ResetBlocking();
-		}
-
 		private void PrintAbsentee(object sender, System.EventArgs e)
 		{
 			objUI.PrintAbsenteeLetter(_selectedTimeSlot.Date,_selectedTimeSlot.RespEmployeeID, ((Booking)_selectedTimeSlot).Patient.ActorID);
@@ -550,6 +508,73 @@ namespace OPUS.UI.Scheduler
 			_appGrid.ResetBlocking();
 			// Removing a whole series touches many dates, so the bookings are reloaded.
 			PopulateBookings(true,true,true);
+		}
+
+		private void Form_Closed(object sender, System.EventArgs e)
+		{
+			// The visible hour range, the day choice, the planner and the timeline flag are stored
+			// before closing so the next session opens the same way.
+			_objUI.groupSettings[PlannerSettings.MinRow].Value = _appGrid.MinRow.ToMinutes;
+			_objUI.groupSettings[PlannerSettings.MaxRow].Value = _appGrid.MaxRow.ToMinutes;
+
+			if (_showNoOfDaysButton != null)
+			{
+				_objUI.groupSettings[PlannerSettings.DefaultDays].Value = _showNoOfDaysButton;
+			}
+
+			_objUI.groupSettings[PlannerSettings.LastUsedPlanner].Value = _objUI.plannerID;
+
+			_objUI.groupSettings[PlannerSettings.DisplayTimeLine].Value = _appGrid.DisplayTimeLine;
+			
+			_objUI.SaveSchedulerSettings();
+
+			if (timer != null)
+			{
+				// Unhooks the refresh timer so it doesn't tick against a closed form.
+				timer.Tick -= new EventHandler(RefreshForm);
+			}
+		}
+
+		private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)
+		{
+			Booking booking = (Booking)e.TimeSlot;
+			Cursor.Current = Cursors.WaitCursor;
+			ArrayList al = new ArrayList();
+			al.Add(booking);
+
+			// Saves only this booking, then reloads the bookings so the grid shows the stored
+			// text.
+			objUI.SaveBooking(frmScheduler, al, null, false, false, false, _objUI.dsSchedulerBooking, true, true, false, false); 
+		
+			PopulateBookings(true,true,false);
+			Cursor.Current = Cursors.Default;
+		}
+
+		private void EditPreDef_Click(object sender, System.EventArgs e)
+		{
+			_objUI.OpenBookingModel(frmScheduler);
+			_objUI.GetBookingModelDynamic();
+			IniInsertMenu();
+		}
+
+		private void OpenPlannerNote(object sender,OpusAppMouseEventArgs e)
+		{
+			_objUI.OpenPlannerNote(e.Column.PlannerNoteID,e.Column.Date,e.Column.Resource);
+			// Reloads notes for one month on each side of the displayed range, matching what the
+			// view may show.
+			_objUI.GetBookingPlannerNoteDynamic(_objUI.displayFromDate.AddMonths(-1),_objUI.displayToDate.AddMonths(1),OpusGlobal.Instance().ActiveEmployee.ActorID);
+			PopulatePlannerNotes();
+			_appGrid.Invalidate();
+		}
+
+		private void DeleteBooking(object sender, System.EventArgs e)
+		{
+			// After deleting, the selection and blocking are cleared so no menu acts on the
+			// removed slot.
+			objUI.DeleteBooking(frmScheduler, (Booking)_selectedTimeSlot, _objUI.dsSchedulerBooking, false);
+			_selectedTimeSlot = null;
+			_appGrid.UnSelectBooking();
+			_appGrid.ResetBlocking();
 		}
 
 		private void DisplaySearch()
@@ -820,31 +845,6 @@ namespace OPUS.UI.Scheduler
 			{
 				HandleError(ex);
 				return false;
-			}
-		}
-
-		private void Form_Closed(object sender, System.EventArgs e)
-		{
-			// The visible hour range, the day choice, the planner and the timeline flag are stored
-			// before closing so the next session opens the same way.
-			_objUI.groupSettings[PlannerSettings.MinRow].Value = _appGrid.MinRow.ToMinutes;
-			_objUI.groupSettings[PlannerSettings.MaxRow].Value = _appGrid.MaxRow.ToMinutes;
-
-			if (_showNoOfDaysButton != null)
-			{
-				_objUI.groupSettings[PlannerSettings.DefaultDays].Value = _showNoOfDaysButton;
-			}
-
-			_objUI.groupSettings[PlannerSettings.LastUsedPlanner].Value = _objUI.plannerID;
-
-			_objUI.groupSettings[PlannerSettings.DisplayTimeLine].Value = _appGrid.DisplayTimeLine;
-			
-			_objUI.SaveSchedulerSettings();
-
-			if (timer != null)
-			{
-				// Unhooks the refresh timer so it doesn't tick against a closed form.
-				timer.Tick -= new EventHandler(RefreshForm);
 			}
 		}
     }

@@ -1,6 +1,5 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.7.cs; each member with its first error:
-//   private void OpenEmpDay(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenEmployeeDay'
 //   private void MoveAllPatient(object sender, EventArgs e)  --  CS0103: The name 'ShowMoveAllOverlay' does not exist in the current context
 //   private void MoveAllClinic(object sender, EventArgs e)  --  CS0103: The name 'ShowMoveAllOverlay' does not exist in the current context
 //   private void MoveWorkingHour(object sender, EventArgs e)  --  CS1739: The best overload for 'ActivateDragFromOutside' does not have a parameter named 'moveAllDay'
@@ -13,6 +12,7 @@
 //   private void GetWaitingList()  --  CS0117: 'WaitingListDataSelection' does not contain a definition for 'OnlyForProvidingResource'
 //   private void gridWaitingList_InitializeRow(object sender, InitializeRowEventArgs e)  --  CS0246: The type or namespace name 'GridItemBase' could not be found
 //   private void ActorChanged(object sender, OpusCustomerChangedEventArgs e)  --  CS0117: 'OpusCountry' does not contain a definition for 'Qatar'
+//   private void OpenEmpDay(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenEmployeeDay'
 //   private void MovePatient(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
 //   private void MoveClinic(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
 //   private void MoveIncorrect(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
@@ -45,13 +45,6 @@ namespace OPUS.UI.Scheduler
 {
     public partial class SchedulerUI
     {
-	private void OpenEmpDay(object sender, EventArgs e)
-	{
-		((Control)frmScheduler).Top = 0;
-		((Control)frmScheduler).Left = 205;
-		objUI.OpenEmployeeDay(frmScheduler);
-	}
-
 	/// <summary>
 	/// The flags are set before MoveAppmnt so that the drag starts in move-all mode. The overlay is
 	/// shown only after the drag is activated.
@@ -357,6 +350,13 @@ namespace OPUS.UI.Scheduler
 		{
 			GetWaitingList();
 		}
+	}
+
+	private void OpenEmpDay(object sender, EventArgs e)
+	{
+		((Control)frmScheduler).Top = 0;
+		((Control)frmScheduler).Left = 205;
+		objUI.OpenEmployeeDay(frmScheduler);
 	}
 
 	private void MovePatient(object sender, EventArgs e)

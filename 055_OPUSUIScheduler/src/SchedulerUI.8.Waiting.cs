@@ -5,14 +5,14 @@
 //   private void printSelectedView() {  --  CS0117: 'PrintType' does not contain a definition for 'PrintAll'
 //   private void printFromTo() {  --  CS0246: The type or namespace name 'frmGetFromToPrint' could not be found
 //   public void SetView(Object sender, EventArgs e) {  --  CS0117: 'eWorkingHourStatus' does not contain a definition for 'Schedule'
-//   private void EditPreBlock_Click(object sender, System.EventArgs e) {  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPreblock'
 //   private void CreateOrDeleteThankYouForVisitingSms(object sender, EventArgs e) {  --  CS0117: 'SMS_Type' does not contain a definition for 'ThankYouForVisiting'
 //   private void CreateThankYouForVisitingSms() {  --  CS0117: 'SMS_State' does not contain a definition for 'Untestet'
 //   private void CreateBookingConfirmationSms() {  --  CS0117: 'SMS_State' does not contain a definition for 'Untestet'
-//   private void PrintScheduler(Object sender, System.EventArgs e) {  --  CS0103: The name 'printSelectedDay' does not exist in the current context
-//   private void lstSchemaBatch_MouseDown(object sender, System.Windows.Forms.MouseEventArgs e  --  CS0103: The name 'PopulateBookings' does not exist in the current context
-//   private static string GetPatientOrGuardiansMobile(Booking booking) {  --  CS0103: The name 'GetSmsTypesInNewBookings' does not exist in the current context
 //   private void RefreshFormTimer()  --  CS1061: 'SchedulerUI' does not contain a definition for 'RefreshForm'
+//   private void EditPreBlock_Click(object sender, System.EventArgs e) {  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPreblock'
+//   private void PrintScheduler(Object sender, System.EventArgs e) {  --  CS0103: The name 'printSelectedDay' does not exist in the current context
+//   private static string GetPatientOrGuardiansMobile(Booking booking) {  --  CS0103: The name 'GetSmsTypesInNewBookings' does not exist in the current context
+//   private void lstSchemaBatch_MouseDown(object sender, System.Windows.Forms.MouseEventArgs e  --  CS0103: The name 'PopulateBookings' does not exist in the current context
 using System;
 using System.Data;
 using System.Drawing;
@@ -487,12 +487,6 @@ namespace OPUS.UI.Scheduler
 			}
 		}
 
-		private void EditPreBlock_Click(object sender, System.EventArgs e) {
-			objUI.OpenPreblock(frmScheduler);
-			objUI.GetPreblockModelDynamic();
-			IniInsertMenuPreblock();
-		}
-
 		/// <summary>
 		/// Toggles the thank-you message for the selected booking. Bookings without a patient
 		/// (ActorID 0) are ignored.
@@ -634,6 +628,27 @@ namespace OPUS.UI.Scheduler
             book.ThankYouForVisitingSms = true;
 		}
 
+		private void RefreshFormTimer()
+        {
+			if(timer != null) {
+                timer.Tick -= this.RefreshForm;
+			}
+			// The setting is multiplied by 100000 ms, so a value of 3 gives a 300000 ms, or
+			// five-minute, refresh interval. The handler is removed from the old timer before a
+			// new one is created, so each call leaves only one subscription.
+			int intervall = (int)_objUI.groupSettings[PlannerSettings.ActivityResetTimeOut].Value;
+			timer = new System.Windows.Forms.Timer();
+			this.timer.Interval = intervall * 100000;
+			timer.Enabled = true;
+            this.timer.Tick += this.RefreshForm;
+		}
+
+		private void EditPreBlock_Click(object sender, System.EventArgs e) {
+			objUI.OpenPreblock(frmScheduler);
+			objUI.GetPreblockModelDynamic();
+			IniInsertMenuPreblock();
+		}
+
 		private void PrintScheduler(Object sender, System.EventArgs e) {
 			if (sender.Equals(frmScheduler.toolStripMenuItemPrintSelectedDay)) {
 				//Print Selected Day
@@ -645,6 +660,17 @@ namespace OPUS.UI.Scheduler
 				//Print Patients
 				printFromTo();
 			}
+		}
+
+		private static string GetPatientOrGuardiansMobile(Booking booking) {
+			SMS sms = new SMS(OpusGlobal.Instance().ActiveBusiness.ActorID);
+            // Only the first prepared message is used to look up the number. With none prepared,
+            // an empty string is returned.
+            System.Collections.ArrayList dataObjects = sms.SetupSMSBooking(booking.BookingID, booking.Patient.ActorID, booking.RespEmployeeID, booking.BusinessID, booking.Date, booking.EndDate, decimal.Zero, GetSmsTypesInNewBookings());
+			if (dataObjects.Count > 0) {
+				return sms.GetPatientOrGuardiansMobileNo((DataSMS)dataObjects[0]);
+			}
+			return "";
 		}
 
 		/// <summary>
@@ -726,32 +752,6 @@ namespace OPUS.UI.Scheduler
 					}
 				}
 			}
-		}
-
-		private static string GetPatientOrGuardiansMobile(Booking booking) {
-			SMS sms = new SMS(OpusGlobal.Instance().ActiveBusiness.ActorID);
-            // Only the first prepared message is used to look up the number. With none prepared,
-            // an empty string is returned.
-            System.Collections.ArrayList dataObjects = sms.SetupSMSBooking(booking.BookingID, booking.Patient.ActorID, booking.RespEmployeeID, booking.BusinessID, booking.Date, booking.EndDate, decimal.Zero, GetSmsTypesInNewBookings());
-			if (dataObjects.Count > 0) {
-				return sms.GetPatientOrGuardiansMobileNo((DataSMS)dataObjects[0]);
-			}
-			return "";
-		}
-
-		private void RefreshFormTimer()
-        {
-			if(timer != null) {
-                timer.Tick -= this.RefreshForm;
-			}
-			// The setting is multiplied by 100000 ms, so a value of 3 gives a 300000 ms, or
-			// five-minute, refresh interval. The handler is removed from the old timer before a
-			// new one is created, so each call leaves only one subscription.
-			int intervall = (int)_objUI.groupSettings[PlannerSettings.ActivityResetTimeOut].Value;
-			timer = new System.Windows.Forms.Timer();
-			this.timer.Interval = intervall * 100000;
-			timer.Enabled = true;
-            this.timer.Tick += this.RefreshForm;
 		}
     }
 }

@@ -78,9 +78,5 @@ namespace OPUS.UI.Scheduler {
 
 		#region Refresh timer
 		#endregion
-		
-
-
-
 	}
 }

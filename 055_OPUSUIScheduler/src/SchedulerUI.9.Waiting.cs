@@ -3,10 +3,10 @@
 //   private void opusGlobal_RefreshSchedulerForms(object sender, EventArgs e)  --  CS0234: The type or namespace name 'frmPlanner' does not exist in the namespace 'OPUS.UI.Main'
 //   private void mnuXheight_Click(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'RowHeight'
 //   private void IniMenu()  --  CS1061: 'SchedulerUI' does not contain a definition for 'mnuXheight_Click'
-//   private void IniInsertMenu()  --  CS0103: The name 'mnuPreDef_Click' does not exist in the current context
-//   private void IniInsertMenuOld()  --  CS0103: The name 'mnuPreDef_Click' does not exist in the current context
 //   private void IniInsertMenuPreblock()  --  CS0103: The name 'mnuPreBlock_Click' does not exist in the current context
 //   private void IniInsertMenuPreblockOld()  --  CS0103: The name 'mnuPreBlock_Click' does not exist in the current context
+//   private void IniInsertMenu()  --  CS0103: The name 'mnuPreDef_Click' does not exist in the current context
+//   private void IniInsertMenuOld()  --  CS0103: The name 'mnuPreDef_Click' does not exist in the current context
 //   private void EmployeeChanged(object sender, EventArgs e)  --  CS0103: The name 'PopulateGrid' does not exist in the current context
 using System;
 using System.Windows.Forms;
@@ -293,6 +293,95 @@ namespace OPUS.UI.Scheduler
         }
 
         /// <summary>
+        /// Fills the insert-preblock menu. Setting 8005 chooses the list, with the same "no list"
+        /// values and Priority ordering as the booking menu.
+        /// </summary>
+        private void IniInsertMenuPreblock()
+        {
+            OpusGlobal opusGlobal = OpusGlobal.Instance();
+            object preBlockListID = opusGlobal.Setting.GetSetting(8005, (byte)1);
+
+            if (preBlockListID == null || preBlockListID.Equals("-1") || preBlockListID.Equals("0"))
+                IniInsertMenuPreblockOld();
+            else
+            {
+                OpusMenuItem m = frmScheduler.mnuInsertPreBlock;
+                EventHandler ev = new EventHandler(mnuPreBlock_Click);
+                m.MenuItems.Clear();
+                var s = from m2 in this.objUI.dsPreblockModel.Tables["lnkPreblockModelList"].AsEnumerable()
+                        where m2.Field<int>("PreblockModelList_ID").ToString() == preBlockListID.ToString()
+                        orderby m2.Field<decimal>("Priority")
+                        select m2.Field<int>("PreblockModel_ID");
+                foreach (int i in s)
+                {
+                    var d = from m2 in this.objUI.dsPreblockModel.Tables["PreblockModel"].AsEnumerable()
+                            where m2.Field<int>("PreblockModelID") == i
+                            select m2;
+                    foreach (DataRow r in d)
+                    {
+                        OpusMenuItem newItem = new OpusMenuItem(r["Name"].ToString(), false, ev, r["Name"].ToString(), false);
+                        // Preblock models of type 7 are enabled only when the user may edit
+                        // preblocks. Other types are always enabled.
+                        if (int.Parse(r["PreblockType"].ToString()) == 7)   
+                             newItem.Enabled = this.hasPermissionToEditPreblock;
+                        newItem.ItemData = (int)r["PreblockModelID"];
+                        m.MenuItems.Add(newItem);
+                     
+                    }
+                }
+                    // The separator is shown only when the menu has at least one preblock item, so
+                    // an empty menu shows no stray line.
+                    if (m.MenuItems.Count > 0)
+                        frmScheduler.mnuSeparatorPreBlock.Visible = true;
+                    else
+                        frmScheduler.mnuSeparatorPreBlock.Visible = false;
+            }
+        }
+
+        /// <summary>
+        /// Fallback filling of the insert-preblock menu from every preblock model, in table order.
+        /// </summary>
+        private void IniInsertMenuPreblockOld()
+        {
+            OpusMenuItem m = frmScheduler.mnuInsertPreBlock;
+
+            // Walks backwards so removals do not skip items. The "OpusEditPreblock" item stays
+            // only while the PreblockModel table is empty.
+            for (int i = m.MenuItems.Count - 1; i >= 0; i--)
+            {
+                OpusMenuItem c = ((OpusMenuItem)m.MenuItems[i]);
+                if (c.Tag != null)
+                {
+                    if (c.Tag.ToString() == "OpusEditPreblock")
+                    {
+                        if (this.objUI.dsPreblockModel.Tables["PreblockModel"].Rows.Count != 0)
+                            m.MenuItems.Remove(m.MenuItems[i]);
+                    }
+                    else
+                        m.MenuItems.Remove(m.MenuItems[i]);
+                }
+                else
+                    m.MenuItems.Remove(m.MenuItems[i]);
+            }
+            EventHandler ev = new EventHandler(mnuPreBlock_Click);
+            foreach (System.Data.DataRow r in
+                this.objUI.dsPreblockModel.Tables["PreblockModel"].Rows)
+            {
+                OpusMenuItem newItem = new OpusMenuItem(r["Name"].ToString(), false, ev, r["Name"].ToString(), false);
+                if (int.Parse((r["PreblockType"]).ToString()) == 7)
+                    newItem.Enabled = this.hasPermissionToEditPreblock; 
+                newItem.ItemData = (int)r["PreblockModelID"];
+                m.MenuItems.Add(newItem);
+            }
+            // Counts after filling. In the fallback the kept edit item counts too, so the
+            // separator shows even when the table is empty.
+            if (m.MenuItems.Count > 0)
+                frmScheduler.mnuSeparatorPreBlock.Visible = true;
+            else
+                frmScheduler.mnuSeparatorPreBlock.Visible = false;
+        }
+
+        /// <summary>
         /// Fills the insert-booking menu with booking models. If setting 8003 names a model list,
         /// the menu shows that list's members in Priority order. Otherwise it falls back to every
         /// model in the table.
@@ -392,95 +481,6 @@ namespace OPUS.UI.Scheduler
                     }
                 }
             }
-        }
-
-        /// <summary>
-        /// Fills the insert-preblock menu. Setting 8005 chooses the list, with the same "no list"
-        /// values and Priority ordering as the booking menu.
-        /// </summary>
-        private void IniInsertMenuPreblock()
-        {
-            OpusGlobal opusGlobal = OpusGlobal.Instance();
-            object preBlockListID = opusGlobal.Setting.GetSetting(8005, (byte)1);
-
-            if (preBlockListID == null || preBlockListID.Equals("-1") || preBlockListID.Equals("0"))
-                IniInsertMenuPreblockOld();
-            else
-            {
-                OpusMenuItem m = frmScheduler.mnuInsertPreBlock;
-                EventHandler ev = new EventHandler(mnuPreBlock_Click);
-                m.MenuItems.Clear();
-                var s = from m2 in this.objUI.dsPreblockModel.Tables["lnkPreblockModelList"].AsEnumerable()
-                        where m2.Field<int>("PreblockModelList_ID").ToString() == preBlockListID.ToString()
-                        orderby m2.Field<decimal>("Priority")
-                        select m2.Field<int>("PreblockModel_ID");
-                foreach (int i in s)
-                {
-                    var d = from m2 in this.objUI.dsPreblockModel.Tables["PreblockModel"].AsEnumerable()
-                            where m2.Field<int>("PreblockModelID") == i
-                            select m2;
-                    foreach (DataRow r in d)
-                    {
-                        OpusMenuItem newItem = new OpusMenuItem(r["Name"].ToString(), false, ev, r["Name"].ToString(), false);
-                        // Preblock models of type 7 are enabled only when the user may edit
-                        // preblocks. Other types are always enabled.
-                        if (int.Parse(r["PreblockType"].ToString()) == 7)   
-                             newItem.Enabled = this.hasPermissionToEditPreblock;
-                        newItem.ItemData = (int)r["PreblockModelID"];
-                        m.MenuItems.Add(newItem);
-                     
-                    }
-                }
-                    // The separator is shown only when the menu has at least one preblock item, so
-                    // an empty menu shows no stray line.
-                    if (m.MenuItems.Count > 0)
-                        frmScheduler.mnuSeparatorPreBlock.Visible = true;
-                    else
-                        frmScheduler.mnuSeparatorPreBlock.Visible = false;
-            }
-        }
-
-        /// <summary>
-        /// Fallback filling of the insert-preblock menu from every preblock model, in table order.
-        /// </summary>
-        private void IniInsertMenuPreblockOld()
-        {
-            OpusMenuItem m = frmScheduler.mnuInsertPreBlock;
-
-            // Walks backwards so removals do not skip items. The "OpusEditPreblock" item stays
-            // only while the PreblockModel table is empty.
-            for (int i = m.MenuItems.Count - 1; i >= 0; i--)
-            {
-                OpusMenuItem c = ((OpusMenuItem)m.MenuItems[i]);
-                if (c.Tag != null)
-                {
-                    if (c.Tag.ToString() == "OpusEditPreblock")
-                    {
-                        if (this.objUI.dsPreblockModel.Tables["PreblockModel"].Rows.Count != 0)
-                            m.MenuItems.Remove(m.MenuItems[i]);
-                    }
-                    else
-                        m.MenuItems.Remove(m.MenuItems[i]);
-                }
-                else
-                    m.MenuItems.Remove(m.MenuItems[i]);
-            }
-            EventHandler ev = new EventHandler(mnuPreBlock_Click);
-            foreach (System.Data.DataRow r in
-                this.objUI.dsPreblockModel.Tables["PreblockModel"].Rows)
-            {
-                OpusMenuItem newItem = new OpusMenuItem(r["Name"].ToString(), false, ev, r["Name"].ToString(), false);
-                if (int.Parse((r["PreblockType"]).ToString()) == 7)
-                    newItem.Enabled = this.hasPermissionToEditPreblock; 
-                newItem.ItemData = (int)r["PreblockModelID"];
-                m.MenuItems.Add(newItem);
-            }
-            // Counts after filling. In the fallback the kept edit item counts too, so the
-            // separator shows even when the table is empty.
-            if (m.MenuItems.Count > 0)
-                frmScheduler.mnuSeparatorPreBlock.Visible = true;
-            else
-                frmScheduler.mnuSeparatorPreBlock.Visible = false;
         }
 
         /// <summary>

@@ -90,6 +90,5 @@ namespace OPUS.UI.Scheduler
                 HandleError(ex);
             }
         }
-
     }
 }

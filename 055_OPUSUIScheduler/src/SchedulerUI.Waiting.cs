@@ -1,13 +1,13 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.cs; each member with its first error:
 //   private DateTime SetStartDate(int moveNo, DateTime startDate)  --  CS0019: Operator '&' cannot be applied to operands of type 'double' and 'int'
-//   private void PopulateBookings(bool renewData, bool repopulateBookings, bool movePrevious)  --  CS1061: 'UIScheduler' does not contain a definition for 'GetBookingsWorkingHoursFromDB'
 //   private string GetEmployeeList()  --  CS0117: 'eSchedulerView' does not contain a definition for 'Group'
-//   private OpusContextMenu GetPopupBookingMenu(Booking booking)  --  CS0117: 'eBookingStatus' does not contain a definition for 'Confirmed'
 //   private void standardMI_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'AddressProtectionLogin'
+//   private void PopulateBookings(bool renewData, bool repopulateBookings, bool movePrevious)  --  CS0103: The name 'GetEmployeeList' does not exist in the current context
+//   private OpusContextMenu GetPopupBookingMenu(Booking booking)  --  CS0103: The name 'standardMI_Click' does not exist in the current context
 //   private void ChangeDate(int moveNo, bool moveNoIsMonth, bool moveNoIsWeek = false)  --  CS0103: The name 'SetStartDate' does not exist in the current context
+//   private void PopupTimeSlotMenu(object sender, OpusAppMouseEventArgs e)  --  CS0103: The name 'GetPopupWorkPeriodMenu' does not exist in the current context
 //   private void PopulateGrid(bool renewData, bool repopulateBookings, bool movePrevious)  --  CS0103: The name 'PopulateBookings' does not exist in the current context
-//   private void PopupTimeSlotMenu(object sender, OpusAppMouseEventArgs e)  --  CS0103: The name 'GetPopupBookingMenu' does not exist in the current context
 //   private void ChangeDate(ToolStripItem tbButton)  --  CS7036: There is no argument given that corresponds to the required parameter 'renewData' of 'SchedulerUI.ChangeDate(DateTime, bool, bool)'
 //   public void ChangeDate(DateTime date, bool movePrevious, bool renewData)  --  CS1061: 'SchedulerUI' does not contain a definition for 'PopulateGrid'
 using System;
@@ -75,6 +75,50 @@ namespace OPUS.UI.Scheduler
             return startDate;
         }
 
+        private string GetEmployeeList()
+        {
+            // The form is created here if needed, because its controls are read just below.
+            if (frmScheduler == null)
+                frmScheduler = new frmScheduler(_objUI, mdiParentSize);
+
+            // The result is a comma-separated list of IDs with the active employee first, for
+            // example "12, 15, 20". Other providers are appended only when provider view is on and
+            // the view is not Group.
+            string employeeIDs = OpusGlobal.Instance().ActiveEmployee.ActorID.ToString();
+            if (frmScheduler.chkViewProviders.Checked && (frmScheduler.SchedulerView != eSchedulerView.Group))
+            {
+                foreach (ListViewItem item in frmScheduler.chkLstEmployee.Items)
+                {
+                    CboColourItemOpus tempCboColourItem = (CboColourItemOpus)item.Tag;
+                    employeeIDs = employeeIDs + ", " + tempCboColourItem.ID.ToString();
+                }
+            }
+            return employeeIDs;
+        }
+
+        private void standardMI_Click(object sender, EventArgs e)
+        {
+            // _selectedTimeSlot is cast to Booking without a check. This menu is only built for
+            // bookings with a patient.
+            Booking booking = (Booking)_selectedTimeSlot;
+
+            // When AddressProtectionLogin returns false, nothing is opened.
+            if (!_objUI.AddressProtectionLogin(booking.Patient.AddressProtection, booking.Patient.ActorID, AuditTable.Customer, AuditType.Update, AuditEvent.PrintJournal, string.Format("PatientID {0} communication template print with code 6/7", booking.Patient.ActorID)))
+                return;
+
+            // The template gets a single-row Patient table holding only the patient's ActorID.
+            DataSet ds = new DataSet();
+            int actorID = booking.Patient.ActorID;
+            ds.Tables.Add("Patient");
+            ds.Tables[("Patient")].Columns.Add("ActorID", actorID.GetType());
+            ds.Tables["Patient"].Rows.Add(actorID);
+
+
+            // The menu item's Tag must hold a Guid string, or the Guid constructor throws.
+            OPUS.UI.Main.Communication.frmCommunicationItem frm = new OPUS.UI.Main.Communication.frmCommunicationItem(new Guid(((MenuItem)sender).Tag.ToString()), ds, true);
+            frm.ShowDialog();
+        }
+
         private void PopulateBookings(bool renewData, bool repopulateBookings, bool movePrevious)
         {
             // Slots and hours are cleared so that columns do not keep entries from the previous
@@ -106,27 +150,6 @@ namespace OPUS.UI.Scheduler
 
             _appGrid.SwitchTimeSlotView();
             _appGrid.ShowWarningIfBookingIsOutsideView();
-        }
-
-        private string GetEmployeeList()
-        {
-            // The form is created here if needed, because its controls are read just below.
-            if (frmScheduler == null)
-                frmScheduler = new frmScheduler(_objUI, mdiParentSize);
-
-            // The result is a comma-separated list of IDs with the active employee first, for
-            // example "12, 15, 20". Other providers are appended only when provider view is on and
-            // the view is not Group.
-            string employeeIDs = OpusGlobal.Instance().ActiveEmployee.ActorID.ToString();
-            if (frmScheduler.chkViewProviders.Checked && (frmScheduler.SchedulerView != eSchedulerView.Group))
-            {
-                foreach (ListViewItem item in frmScheduler.chkLstEmployee.Items)
-                {
-                    CboColourItemOpus tempCboColourItem = (CboColourItemOpus)item.Tag;
-                    employeeIDs = employeeIDs + ", " + tempCboColourItem.ID.ToString();
-                }
-            }
-            return employeeIDs;
         }
 
         /// <summary>
@@ -349,29 +372,6 @@ namespace OPUS.UI.Scheduler
 
         }
 
-        private void standardMI_Click(object sender, EventArgs e)
-        {
-            // _selectedTimeSlot is cast to Booking without a check. This menu is only built for
-            // bookings with a patient.
-            Booking booking = (Booking)_selectedTimeSlot;
-
-            // When AddressProtectionLogin returns false, nothing is opened.
-            if (!_objUI.AddressProtectionLogin(booking.Patient.AddressProtection, booking.Patient.ActorID, AuditTable.Customer, AuditType.Update, AuditEvent.PrintJournal, string.Format("PatientID {0} communication template print with code 6/7", booking.Patient.ActorID)))
-                return;
-
-            // The template gets a single-row Patient table holding only the patient's ActorID.
-            DataSet ds = new DataSet();
-            int actorID = booking.Patient.ActorID;
-            ds.Tables.Add("Patient");
-            ds.Tables[("Patient")].Columns.Add("ActorID", actorID.GetType());
-            ds.Tables["Patient"].Rows.Add(actorID);
-
-
-            // The menu item's Tag must hold a Guid string, or the Guid constructor throws.
-            OPUS.UI.Main.Communication.frmCommunicationItem frm = new OPUS.UI.Main.Communication.frmCommunicationItem(new Guid(((MenuItem)sender).Tag.ToString()), ds, true);
-            frm.ShowDialog();
-        }
-
         /// <summary>
         /// Month moves use AddMonths and week moves use 7-day steps. Backward day moves go through
         /// SetStartDate so that hidden weekdays are skipped. Forward day moves just add days, and
@@ -401,6 +401,36 @@ namespace OPUS.UI.Scheduler
             // The first column is read back because IniPlannerDates may move the start, for
             // example to a Monday or to a previous period. At least one column must exist.
             startingDate = _appGrid.Columns[0].Date.Date;
+        }
+
+        private void PopupTimeSlotMenu(object sender, OpusAppMouseEventArgs e)
+        {
+            // The slot is stored on every mouse button, not only the right one. Template handlers
+            // read it later.
+            _selectedTimeSlot = e.TimeSlot;
+            if (e.Button == System.Windows.Forms.MouseButtons.Right)
+            {
+                OpusContextMenu popupMnu = null;
+                if (e.TimeSlot is Booking)
+                {
+                    _selectedTimeSlot = e.TimeSlot;
+                    popupMnu = GetPopupBookingMenu((Booking)e.TimeSlot);
+                }
+                else if (e.TimeSlot is WorkingHour)
+                {
+                    _selectedTimeSlot = e.TimeSlot;
+                    popupMnu = GetPopupWorkPeriodMenu((WorkingHour)e.TimeSlot);
+                }
+                else if (e.TimeSlot is PreBlock)
+                {
+                    _selectedTimeSlot = e.TimeSlot;
+                    popupMnu = GetPopupPreBlockMenu((PreBlock)e.TimeSlot);
+                }
+                if (popupMnu != null)
+                {
+                    popupMnu.Show((Control)sender, new Point(e.X + _appGrid.Left, e.Y + _appGrid.Top));
+                }
+            }
         }
 
         private void PopulateGrid(bool renewData, bool repopulateBookings, bool movePrevious)
@@ -461,36 +491,6 @@ namespace OPUS.UI.Scheduler
             {
                 // The previous cursor is restored even on an early return or after an error.
                 Cursor.Current = tempCursor;
-            }
-        }
-
-        private void PopupTimeSlotMenu(object sender, OpusAppMouseEventArgs e)
-        {
-            // The slot is stored on every mouse button, not only the right one. Template handlers
-            // read it later.
-            _selectedTimeSlot = e.TimeSlot;
-            if (e.Button == System.Windows.Forms.MouseButtons.Right)
-            {
-                OpusContextMenu popupMnu = null;
-                if (e.TimeSlot is Booking)
-                {
-                    _selectedTimeSlot = e.TimeSlot;
-                    popupMnu = GetPopupBookingMenu((Booking)e.TimeSlot);
-                }
-                else if (e.TimeSlot is WorkingHour)
-                {
-                    _selectedTimeSlot = e.TimeSlot;
-                    popupMnu = GetPopupWorkPeriodMenu((WorkingHour)e.TimeSlot);
-                }
-                else if (e.TimeSlot is PreBlock)
-                {
-                    _selectedTimeSlot = e.TimeSlot;
-                    popupMnu = GetPopupPreBlockMenu((PreBlock)e.TimeSlot);
-                }
-                if (popupMnu != null)
-                {
-                    popupMnu.Show((Control)sender, new Point(e.X + _appGrid.Left, e.Y + _appGrid.Top));
-                }
             }
         }
 

@@ -31,7 +31,6 @@ namespace OPUS.UI.Scheduler
             f.Planner_Changed += Planner_Changed;
             f.Form_KeyUp += Form_KeyUp;
             f.ActivatePatient += ActivatePatient;
-            f.BeforeDragDrop += BeforeDragDrop;
             f.DragCompleted += DragCompleted;
             f.DragOutsideCompleted += DragOutsideCompleted;
             f.GridSelectionChanged += GridSelectionChanged;

@@ -139,6 +139,7 @@ namespace OPUS.UI.Scheduler
             f.WaitingList_InitializeLayout += gridWaitingList_InitializeLayout;
             f.RegisterBooking_Click += RegisterBooking_Click;
             f.SchemaBatchRestore_Click += mnuSchemaBatchRestore_Click;
+            f.BeforeDragDrop += BeforeDragDrop;
         }
 
         /// <summary>The user's rights that the menus read: preblock models of type 7 need the right to change preblocks.</summary>

@@ -125,7 +125,5 @@ namespace OPUS.UI.Scheduler
 
 
         #endregion Events
-
-
     }
 }

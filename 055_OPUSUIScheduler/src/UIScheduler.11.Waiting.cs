@@ -47,6 +47,5 @@ namespace OPUS.UI.Scheduler
                 }
             }
         }
-
     }
 }

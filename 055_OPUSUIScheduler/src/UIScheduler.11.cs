@@ -457,7 +457,6 @@ namespace OPUS.UI.Scheduler
             tsIsFreeItem.BookingOK = true;
             return tsIsFreeItem;
         }
-
     }
 
 

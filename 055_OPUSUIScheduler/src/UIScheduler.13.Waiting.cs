@@ -679,6 +679,5 @@ namespace OPUS.UI.Scheduler
             OpusGlobal.Instance().DoRefreshSchedulerForms(uiSchedulerModule);
             return null;
         }
-
     }
 }

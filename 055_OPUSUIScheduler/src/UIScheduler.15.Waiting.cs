@@ -6,7 +6,7 @@
 //   public bool printRecallReminder(DataSet ds)  --  CS0117: 'MinorApplicationType' does not contain a definition for 'Public'
 //   public Form GetWaitingListStatisticsForm(bool isStartedFromElderix = false)  --  CS0117: 'frmWaitingListStatistics' does not contain a definition for 'IsStartedFromElderix'
 //   public Form GetPrintRecallCardsForm()  --  CS0246: The type or namespace name 'frmPrintRecallCard' could not be found
-//   public Form GetBatchBookingsForm()  --  CS0246: The type or namespace name 'frmGetBatchBookings' could not be found
+//   public Form GetBatchBookingsForm()  --  CS0103: The name 'BatchObjectType' does not exist in the current context
 //   public void OpenEmployeeDay(Form parent)  --  CS0246: The type or namespace name 'EmpDayUI' could not be found
 //   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found
 //   public Form GetToDayForm()  --  CS0246: The type or namespace name 'frmToday' could not be found
@@ -32,15 +32,15 @@ using System.Linq;
 using System.Windows.Forms;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
-using OPUS.Exceptions;
-using OPUS.Extensions;
+// stands nowhere: using OPUS.Exceptions;
+// stands nowhere: using OPUS.Extensions;
 using OPUS.General;
 using OPUS.Global;
 using OPUS.Main;
-using OPUS.OPUSWebService.Customer;
-using OPUS.SchedulerWebServiceV7;
+// stands nowhere: using OPUS.OPUSWebService.Customer;
+// stands nowhere: using OPUS.SchedulerWebServiceV7;
 using OPUS.UI;
-using OPUS.UI.Forms;
+// stands nowhere: using OPUS.UI.Forms;
 using OPUS.UI.General;
 using AuditTable = OPUS.Main.AuditTable;
 
@@ -188,7 +188,6 @@ namespace OPUS.UI.Scheduler
             //refresh preblock model
             GetPreblockModelDynamic();
         }
-
 
         public Form GetAppointmentStatistics()
         {
@@ -390,6 +389,5 @@ namespace OPUS.UI.Scheduler
         {
             new TreatmentUI(this, treatment).DisplayDialog();
         }
-
     }
 }

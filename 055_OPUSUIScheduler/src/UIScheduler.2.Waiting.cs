@@ -1,6 +1,6 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.2.cs; each member with its first error:
-//   private async Task<TimeSlots> BookRecallAsync(Form parentForm, DateTime searchFromDate, Da  --  CS0246: The type or namespace name 'SMS' could not be found
+//   private async Task<TimeSlots> BookRecallAsync(Form parentForm, DateTime searchFromDate, Da  --  CS1061: 'PlannerDS' does not contain a definition for 'Employee'
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -18,12 +18,12 @@ using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
 using OPUS.Global;
 using OPUS.Original.Controls;
-using OPUS.Original.UserControls;
-using OPUS.ProdLogger.BusinessLogic;
-using OPUS.ProdLogger.BusinessLogic.Scheduler;
-using OPUS.ProdLogger.BusinessLogic.Scheduler.DragAndDrop;
-using OPUS.ProdLogger.BusinessLogic.Scheduler.DragAndDrop.TimeStructures;
-using OPUS.ProdLogger.BusinessLogic.Scheduler.Arguments;
+// stands nowhere: using OPUS.Original.UserControls;
+// stands nowhere: using OPUS.ProdLogger.BusinessLogic;
+// stands nowhere: using OPUS.ProdLogger.BusinessLogic.Scheduler;
+// stands nowhere: using OPUS.ProdLogger.BusinessLogic.Scheduler.DragAndDrop;
+// stands nowhere: using OPUS.ProdLogger.BusinessLogic.Scheduler.DragAndDrop.TimeStructures;
+// stands nowhere: using OPUS.ProdLogger.BusinessLogic.Scheduler.Arguments;
 using Main = OPUS.Main;
 using log4net;
 
@@ -766,6 +766,5 @@ namespace OPUS.UI.Scheduler
             OpusGlobal.Instance().DoRefreshSchedulerForms(this);
             return null;
         }
-
     }
 }

@@ -3,7 +3,7 @@
 //   internal TimeSlots ConvertDataSearchEmptyEmployeeToTimeSlots(DataSet ds)  --  CS1503: Argument 1: cannot convert from 'int' to 'System.DateTime'
 //   internal TimeSlots RemoveEmptyEmployeeToTimeSlots(TimeSlots tsEmployee, DateTime periodSta  --  CS1503: Argument 1: cannot convert from 'int' to 'System.DateTime'
 //   internal TimeSlots ConvertDataToRecallTimeDesiresTimeSlots(DataSet ds)  --  CS1503: Argument 4: cannot convert from 'int' to 'System.Drawing.Color'
-//   public Booking ConvertDataRowToBooking(DataRow dr, Resource resource, string _caption, Pat  --  CS0117: 'eBookingStatus' does not contain a definition for 'Confirmed'
+//   public Booking ConvertDataRowToBooking(DataRow dr, Resource resource, string _caption, Pat  --  CS0117: 'eBookingStatus' does not contain a definition for 'MovedQuickCallSystem'
 using System;
 using System.Collections.Generic;
 using System.Collections;
@@ -872,6 +872,5 @@ namespace OPUS.UI.Scheduler
             return booking;
 
         }
-
     }
 }

@@ -22,12 +22,6 @@ namespace OPUS.UI.Scheduler
 {
 	public partial class UIScheduler : BaseUI
 	{
-
-
-
-
-
-
 	}
 
 

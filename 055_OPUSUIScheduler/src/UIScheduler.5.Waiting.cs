@@ -10,7 +10,7 @@ using OPUS.BusinessLogic.Helpers;
 using OPUS.UI.General;
 using OPUS.Data.Dental;
 using OPUS.Data.Scheduler;
-using OPUS.Data.WebService;
+// stands nowhere: using OPUS.Data.WebService;
 using OPUS.Main;
 using OPUS.General;
 using OPUS.Data.Main;
@@ -698,6 +698,5 @@ namespace OPUS.UI.Scheduler
             // cached range already covered the view.
             return reload;
         }
-
     }
 }

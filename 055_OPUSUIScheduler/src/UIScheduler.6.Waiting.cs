@@ -583,6 +583,5 @@ namespace OPUS.UI.Scheduler
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default;
             return retVal;
         }
-
     }
 }

@@ -411,6 +411,5 @@ namespace OPUS.UI.Scheduler
 
             return true;
         }
-
     }
 }

@@ -176,6 +176,5 @@ namespace OPUS.UI.Scheduler
 
             return true;
         }
-
     }
 }

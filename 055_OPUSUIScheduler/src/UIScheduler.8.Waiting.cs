@@ -1,6 +1,6 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.8.cs; each member with its first error:
-//   internal bool CopyWeek(Form parentForm, UIScheduler _objUI, ArrayList timeSlotsToCopy, boo  --  CS0117: 'eBookingStatus' does not contain a definition for 'Denied'
+//   internal bool CopyWeek(Form parentForm, UIScheduler _objUI, ArrayList timeSlotsToCopy, boo  --  CS0117: 'eBookingStatus' does not contain a definition for 'Absent'
 //   internal void ActivatePatient(object sender, Booking selectedBooking)  --  CS0117: 'PlannerSettings' does not contain a definition for 'PlannerDoubleClickAppointment_JournalFields11'
 using System;
 using System.Collections;
@@ -11,8 +11,8 @@ using System.Drawing;
 using System.Windows.Forms;
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.DA;
-using OPUS.BusinessLogic.SD;
-using OPUS.BusinessLogic.UT;
+// stands nowhere: using OPUS.BusinessLogic.SD;
+// stands nowhere: using OPUS.BusinessLogic.UT;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
 using OPUS.General;
@@ -571,6 +571,5 @@ namespace OPUS.UI.Scheduler
       // double-click setting.
       OpusGlobal.Instance().ChangeActiveCustomer(sender, ActorType.Patient, selectedBooking.Patient.ActorID, openJournal);
     }
-
     }
 }

@@ -841,6 +841,5 @@ namespace OPUS.UI.Scheduler
             }
             return posible;
         }
-
     }
 }

@@ -27,6 +27,11 @@ namespace OPUS.Main
         Booked = Active,
         Deleted = DeletedBySchedular,
         // 055's frmScheduler (cancel a booking) spells it this way.
-        Canceled = Cancelled
+        Canceled = Cancelled,
+        // 055's SchedulerUI and UIScheduler name the booking in force (the normal state: only it may be moved, and its
+        // menu offers open, move and print; a booking's status before any move) with these words.
+        Confirmed = Active,
+        Open = Active,
+        normal = Active
     }
 }
