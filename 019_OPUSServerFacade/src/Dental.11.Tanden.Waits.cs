@@ -141,16 +141,6 @@ namespace OPUS.Server.Facade
 
         }
 
-        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
-        {
-
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.UpdateSePreDefDentalContract(updatedDataSet);
-
-        }
-
         public bool ResetSeClaimMessageTreated(int seFKResponseID, int faktID)
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();

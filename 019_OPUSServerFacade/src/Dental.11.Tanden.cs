@@ -232,5 +232,15 @@ namespace OPUS.Server.Facade
             // the data layer.
             return tandenFacade.CountPreviousClaims(ClinicID, PatientID, date, onlyNonSubmitted);
         }
+
+        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.UpdateSePreDefDentalContract(updatedDataSet);
+
+        }
     }
 }

@@ -12,13 +12,6 @@ namespace OPUS.Server.Facade
 {
     public partial class Dental : Base
     {
-        public DataSet GetSePreDefDentalContractByBusinessID(int businessID)
-        {
-            TandenFacade tanFacade = new TandenFacade();
-            tanFacade.LoginInfo = LoginInfo;
-            return tanFacade.GetSePreDefDentalContractByBusinessID(businessID);
-        }
-
         public DataSet ProcessDentalCareContractResponses(int businessID, string clinicID)
         {
             TandenFacade tanFacade = new TandenFacade();

@@ -109,5 +109,12 @@ namespace OPUS.Server.Facade
             return tanFacade.InsertDentalExaminationFI(dataSetToUse);
         }
 
+
+        public DataSet GetSePreDefDentalContractByBusinessID(int businessID)
+        {
+            TandenFacade tanFacade = new TandenFacade();
+            tanFacade.LoginInfo = LoginInfo;
+            return tanFacade.GetSePreDefDentalContractByBusinessID(businessID);
+        }
     }
 }

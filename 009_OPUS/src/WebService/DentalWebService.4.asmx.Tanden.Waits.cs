@@ -174,13 +174,6 @@ namespace OPUS.WebService
             return d.ResetSeClaimMessageTreated(seFKResponseID, faktID);
         }
 
-        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.UpdateSePreDefDentalContract(updatedDataSet);
-        }
-
         public DataSet GetSeFKResponseMessageByID(int messageID)
         {
             Dental d = new Dental();

@@ -81,5 +81,12 @@ namespace OPUS.WebService
 
 
 
+
+        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.UpdateSePreDefDentalContract(updatedDataSet);
+        }
     }
 }

@@ -45,12 +45,5 @@ namespace OPUS.WebService
             dental.LoginInfo = LoginInfo;
             return dental.ProcessDentalCareContractResponses(businessID, clinicID);
         }
-
-        public System.Data.DataSet GetSePreDefDentalContractByBusinessID(Int32 businessID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.GetSePreDefDentalContractByBusinessID(businessID);
-        }
     }
 }

@@ -203,5 +203,12 @@ namespace OPUS.WebService
         }
 
 
+
+        public System.Data.DataSet GetSePreDefDentalContractByBusinessID(Int32 businessID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.GetSePreDefDentalContractByBusinessID(businessID);
+        }
     }
 }

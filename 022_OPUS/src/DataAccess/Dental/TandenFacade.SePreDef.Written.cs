@@ -1,0 +1,42 @@
+// Written from its callers: 019 Dental.GetSePreDefDentalContractByBusinessID/UpdateSePreDefDentalContract (the
+// unversioned members that 009 DentalWebService hands on for 018's frmSePreDefDentalContract). They stood nowhere;
+// they follow their _V2 twins in TandenFacade.37.cs over the unversioned TandenFetcher/TandenModifier members.
+using System;
+using System.Data;
+
+namespace OPUS.DataAccess.Dental
+{
+	public partial class TandenFacade : Base
+	{
+		public virtual DataSet GetSePreDefDentalContractByBusinessID(int businessID)
+		{
+			try
+			{
+				TandenFetcher tf = new TandenFetcher();
+				tf.LoginInfo = this.LoginInfo;
+				return tf.GetSePreDefDentalContractByBusinessID(businessID);
+			}
+			catch (System.Exception)
+			{
+				return null;
+			}
+		}
+
+		public virtual DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
+		{
+			TandenModifier tm = new TandenModifier();
+			tm.LoginInfo = this.LoginInfo;
+
+			if (updatedDataSet.Tables.Contains("SePreDefDentalContract") && (updatedDataSet.Tables["SePreDefDentalContract"].Rows.Count > 0))
+			{
+				updatedDataSet = tm.UpdateSePreDefDentalContract(updatedDataSet);
+
+				if (updatedDataSet.Tables.Contains("SePreDefDentalContractDiagnosis") && (updatedDataSet.Tables["SePreDefDentalContractDiagnosis"].Rows.Count > 0))
+				{
+					updatedDataSet = tm.UpdateSePreDefDentalContractDiagnosis(updatedDataSet);
+				}
+			}
+			return updatedDataSet;
+		}
+	}
+}
