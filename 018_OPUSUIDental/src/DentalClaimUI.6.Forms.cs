@@ -1,6 +1,6 @@
 // Members moved unchanged out of DentalClaimUI.6.cs that open FK claim screens: frmSeTVR2008Conditions, frmSeTVR2008ToothPosition,
 // frmCertificate, frmCertificateList and frmDentalCareContract stand nowhere (not in the first commit); frmTVR2008List,
-// frmSubscription2008List, frmSePreDefDentalContract, frmSeFKPatientActor and frmTVR2008 (its 3-argument constructor) are left out of 018.
+// frmSubscription2008List, frmSeFKPatientActor and frmTVR2008 (its 3-argument constructor) are left out of 018.
 using System;
 using System.Data;
 using System.Collections.Generic;
@@ -78,14 +78,6 @@ namespace OPUS.UI.Dental
 			Form tvr = new frmTVR2008(tvrID, patientHandler, claimMode);
 			tvr.MdiParent  = mdiparent;
 			return tvr.ShowDialog();
-		}
-
-		/// <summary>
-		/// Open dialog to create pre defined dental contracts.
-		/// </summary>
-		public void OpenPreDefDentalContract(){
-			frmSePreDefDentalContract predefdc = new frmSePreDefDentalContract();
-			predefdc.Show();
 		}
 
         public Form GetDentalCareContract2008ListForm()

@@ -127,6 +127,14 @@ namespace OPUS.UI.Dental
 		
         
 
+
+		/// <summary>
+		/// Open dialog to create pre defined dental contracts.
+		/// </summary>
+		public void OpenPreDefDentalContract(){
+			frmSePreDefDentalContract predefdc = new frmSePreDefDentalContract();
+			predefdc.Show();
+		}
 	}
 
 

@@ -16,7 +16,7 @@ using System.Data.SqlClient;
 
 namespace OPUS.UI.Dental
 {
-    public class frmPaymentSpecification : frmBase
+    public partial class frmPaymentSpecification : frmBase
 	{
 		/// <summary>
 		/// This is written into the ClaimID cell of the summation row. Cell formatting uses it to
@@ -112,31 +112,31 @@ namespace OPUS.UI.Dental
             DataSet tempDS = opusGlobal.DentalWebService.GetClaimInvoiceInfoByID(_fkActorID, claimIDList);
             DataSet tempDS2 = null;
 
-            if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V3)
+            if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2ab_1)
             {
                 tempDS2 = opusGlobal.DentalWebService.GetDentalConractInfoByID(_fkActorID, claimIDList);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V4)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2ab_2)
             {
                 tempDS2 = opusGlobal.DentalWebService.GetDentalConractInfoByID_V3(_fkActorID, claimIDList);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V5)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_1)
             {
                 tempDS2 = opusGlobal.DentalWebService.GetDentalConractInfoByID_V4(_fkActorID, claimIDList);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V6)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_2)
             {
                 tempDS2 = opusGlobal.DentalWebService.GetDentalConractInfoByID_V5(_fkActorID, claimIDList);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V7)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_3)
             {
                 tempDS2 = opusGlobal.DentalWebService.GetDentalConractInfoByID_V6(_fkActorID, claimIDList);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V8)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_5)
             {
                 tempDS2 = opusGlobal.DentalWebService.GetDentalConractInfoByID_V7(_fkActorID, claimIDList);
             }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V9)
+            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_8)
             {
                 tempDS2 = opusGlobal.DentalWebService.GetDentalConractInfoByID_V8(_fkActorID, claimIDList);
             }
@@ -220,31 +220,31 @@ namespace OPUS.UI.Dental
         {
             if (_requestID == System.Guid.Empty)
             {
-                if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V3)
+                if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2ab_1)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByMessageID_V2(_responseMessageID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V4)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2ab_2)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByMessageID_V3(_responseMessageID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V5)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_1)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByMessageID_V4(_responseMessageID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V6)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_2)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByMessageID_V5(_responseMessageID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V7)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_3)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByMessageID_V6(_responseMessageID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V8)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_5)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByMessageID_V7(_responseMessageID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V9)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_8)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByMessageID_V8(_responseMessageID);
                 }
@@ -256,31 +256,31 @@ namespace OPUS.UI.Dental
             }
             else
             {
-                if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V3)
+                if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2ab_1)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByRequestID_V2(_requestID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V4)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2ab_2)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByRequestID_V3(_requestID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V5)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_1)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByRequestID_V4(_requestID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V6)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_2)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByRequestID_V5(_requestID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V7)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_3)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByRequestID_V6(_requestID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V8)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_5)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByRequestID_V7(_requestID);
                 }
-                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.V9)
+                else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_8)
                 {
                     ds = opusGlobal.DentalWebService.GetPaymentSpecificationByRequestID_V8(_requestID);
                 }
@@ -1428,40 +1428,6 @@ namespace OPUS.UI.Dental
             }
         }
         
-        private void mnuCreateNote_Click(object sender, EventArgs e)
-        {
-            if (this.gridReimbursedClaim.CurrentCell == null)
-            {
-                return;
-            }
-
-            try
-            {
-                DataRowView drw = (DataRowView)this.gridReimbursedClaim.CurrentCell.OwningRow.DataBoundItem;
-
-                if (this.gridReimbursedClaim.Columns.Contains("SeClaimMessageID"))
-                {
-                    int seMessageID = Functions.NotDBNullInt(drw["SeClaimMessageID"]);
-
-                    string useNote = null;
-                    string claimID = null;
-
-                    frmEditTVRNotes noteForm = new frmEditTVRNotes(seMessageID, false);
-                    if (noteForm.ShowDialog(ref useNote, ref claimID) == System.Windows.Forms.DialogResult.OK )
-                    {
-                        // The note is written to the grid cell only, which updates the bound row
-                        // in the form's DataSet.
-                        this.gridReimbursedClaim["Notes", this.gridReimbursedClaim.CurrentCell.RowIndex].Value = useNote;
-                    }
-                }
-            }
-            catch (Exception error)
-            {
-                HandleError(error);
-
-            }
-        }
-
         private void gridReimbursedClaim_RowContextMenuStripNeeded(object sender, DataGridViewRowContextMenuStripNeededEventArgs e)
         {
             try
@@ -1498,18 +1464,6 @@ namespace OPUS.UI.Dental
             
         }
 
-        private void mnuOpenTVR_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                this.OpenTVR();
-            }
-            catch (Exception error)
-            {
-                HandleError(error);
-            }
-        }
-        
         private void mnuActivatePatient_Click(object sender, EventArgs e)
         {
             if (this.gridReimbursedClaim.CurrentCell == null)
@@ -1555,55 +1509,6 @@ namespace OPUS.UI.Dental
             {
                 OpusGlobal.Instance().ChangeActiveCustomer(this, patientActorID, false, false, false);
             }
-        }
-
-        private void OpenTVR()
-        {
-            if (this.gridReimbursedClaim.CurrentCell == null)
-            {
-                return;
-            }
-
-            int seClaimMessageID = 0;
-            int patientActorID = 0;
-
-            DataRowView drw = (DataRowView)this.gridReimbursedClaim.CurrentCell.OwningRow.DataBoundItem;
-
-            // A row without a local claim message ID is resolved through its ClaimID. A result
-            // below 1 stops the operation with a warning.
-            if (drw["SEClaimMessageID"] == System.DBNull.Value)
-            {
-                seClaimMessageID = OpusGlobal.Instance().DentalWebService.GetSeClaimMessageIdByClaimID(drw["ClaimID"].ToString());
-                if (seClaimMessageID < 1)
-                {
-                    OPUS.UI.General.UserMessage.ShowWarning("Ersättningsbegäran kan inte hittas!");
-                    return;
-                }
-            }
-            else
-            {
-                seClaimMessageID = int.Parse(drw["SEClaimMessageID"].ToString());
-            }
-
-            if (drw["ActorID"] == System.DBNull.Value)
-            {
-                patientActorID = OpusGlobal.Instance().MainWebService.GetActorIDBySSN(Functions.NotDBNullString(drw["PatientIdentity"]));
-                if (patientActorID < 1)
-                {
-                    OPUS.UI.General.UserMessage.ShowWarning("Patient kunde inte hittas");
-                    return;
-                }
-            }
-            else
-            {
-                patientActorID = int.Parse(drw["ActorID"].ToString());
-            }
-
-            PatientHandler patientHandler = new PatientHandler(patientActorID);
-
-            UISeTVR2008 tvr2006 = new UISeTVR2008();
-            tvr2006.OpenTVR2008(seClaimMessageID, patientHandler, FKClaimMode.V1);
-
         }
 
         /// <summary>
@@ -1870,7 +1775,6 @@ namespace OPUS.UI.Dental
             this.mnuOpenTVR.Name = "mnuOpenTVR";
             this.mnuOpenTVR.Size = new System.Drawing.Size(190, 22);
             this.mnuOpenTVR.Text = "Visa ersättningsbegäran";
-            this.mnuOpenTVR.Click += new System.EventHandler(this.mnuOpenTVR_Click);
             // 
             // mnuCorrect1
             // 
@@ -1884,7 +1788,6 @@ namespace OPUS.UI.Dental
             this.mnuCreateNote.Name = "mnuCreateNote";
             this.mnuCreateNote.Size = new System.Drawing.Size(190, 22);
             this.mnuCreateNote.Text = "Skapa notering";
-            this.mnuCreateNote.Click += new System.EventHandler(this.mnuCreateNote_Click);
             // 
             // cmdClose
             // 

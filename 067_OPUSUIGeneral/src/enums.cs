@@ -191,6 +191,8 @@ namespace OPUS.UI.General
         Export_CurrentView,
         // 007's modFinsk.PrintFDoctorCert2 (the Finnish doctor's certificate) prints with this type; new.
         Journal,
+        // 018's frmPaymentSpecification prints the payment specification (rptPaymentSpecification) with it; new.
+        NoETK,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
         // 007's modFaktura prints the Finnish gathered invoice (rptFSamling, "kassasamling") with it: the GatheredInvoice type.

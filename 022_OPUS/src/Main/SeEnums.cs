@@ -8,7 +8,9 @@ namespace OPUS.Main
         None = 0,
         Correction1 = 1,
         Correction2 = 2,
-        Correction3 = 4
+        Correction3 = 4,
+        // 018's frmPaymentSpecification shows the third correction ("Korr. 3") under this name.
+        Correction10 = Correction3
     }
 
     public enum SeClaimMessageType
