@@ -1,6 +1,6 @@
 // Members moved unchanged out of DentalClaimUI.6.cs that open FK claim screens: frmSeTVR2008Conditions, frmSeTVR2008ToothPosition,
 // frmCertificate, frmCertificateList and frmDentalCareContract stand nowhere (not in the first commit); frmTVR2008List,
-// frmSubscription2008List, frmSeFKPatientActor and frmTVR2008 (its 3-argument constructor) are left out of 018.
+// frmSubscription2008List and frmTVR2008 (its 3-argument constructor) are left out of 018.
 using System;
 using System.Data;
 using System.Collections.Generic;
@@ -19,12 +19,6 @@ namespace OPUS.UI.Dental
 {
 	public partial class UISeTVR2008 : BaseUI
     {
-		public void OpenFKPatientActor(Form senderForm, int actorID)
-		{
-			frmSeFKPatientActor fspa=new frmSeFKPatientActor(actorID);
-			fspa.ShowDialog(senderForm);
-		}
-
 		public DialogResult OpenTVR2008(List<OpusTVR2008ClassType> jrID, PatientHandler patientHandler, OPUS.Main.FKClaimMode claimMode)
 		{
 			// If the first entry already has a claim message, that claim alone is opened and the

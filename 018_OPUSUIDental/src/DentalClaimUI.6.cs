@@ -135,6 +135,12 @@ namespace OPUS.UI.Dental
 			frmSePreDefDentalContract predefdc = new frmSePreDefDentalContract();
 			predefdc.Show();
 		}
+
+		public void OpenFKPatientActor(Form senderForm, int actorID)
+		{
+			frmSeFKPatientActor fspa=new frmSeFKPatientActor(actorID);
+			fspa.ShowDialog(senderForm);
+		}
 	}
 
 

@@ -22,7 +22,7 @@ namespace OPUS.UI.Dental
     /// <summary>
     /// Shows all insurance information for a patient.
     /// </summary>
-    public class frmSeFKPatientActor : frmBase
+    public partial class frmSeFKPatientActor : frmBase
     {
         /// <summary>
         /// This starts at -1 until the constructor stores the requested actor.
@@ -657,152 +657,6 @@ namespace OPUS.UI.Dental
             base.Close();
         }
 
-        private void checkPatient_Click(object sender, EventArgs e)
-        {
-            frmSynchronousStatusInfo frmssi = new frmSynchronousStatusInfo(1);
-            OPUS.Global.OpusGlobal opusMain = OPUS.Global.OpusGlobal.Instance();
-            bool isRegistred = true;
-
-            try
-            {
-                if (!CheckForeignID()) return;
-
-                frmssi.Show();
-                // This lets the status window paint before the blocking web service call freezes
-                // the UI thread.
-                Application.DoEvents();
-
-                DataSet dsf = null;
-
-                // The service method follows the configured service version. From Version5 on, the
-                // clinic number is also sent. If no branch matches, dsf stays null, and reading
-                // its tables below throws into the catch.
-                if (opusMain.App.FKServiceVersion == FKServiceVersion.Version1)
-                {
-                    dsf = opusMain.DentalWebService.TandenCheckPatient_V2(
-                        opusMain.ActiveBusiness.ActorID,
-                        opusMain.ActiveBusiness.OrgNo,
-                        _actorID,
-                        this._ssn,
-                        this._country,
-                        this._EUCertificateNo,
-                        this._passportNo,
-                        true
-                    );
-                }
-                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version2)
-                {
-                    dsf = opusMain.DentalWebService.TandenCheckPatient_V3(
-                        opusMain.ActiveBusiness.ActorID,
-                        opusMain.ActiveBusiness.OrgNo,
-                        _actorID,
-                        this._ssn,
-                        this._country,
-                        this._EUCertificateNo,
-                        this._passportNo,
-                        true
-                    );
-                }
-                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version3)
-                {
-                    dsf = opusMain.DentalWebService.TandenCheckPatient_V4(
-                        opusMain.ActiveBusiness.ActorID,
-                        opusMain.ActiveBusiness.OrgNo,
-                        _actorID,
-                        this._ssn,
-                        this._country,
-                        this._EUCertificateNo,
-                        this._passportNo,
-                        true
-                    );
-                }
-                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version4)
-                {
-                    dsf = opusMain.DentalWebService.TandenCheckPatient_V5(
-                       opusMain.ActiveBusiness.ActorID,
-                       opusMain.ActiveBusiness.OrgNo,
-                       _actorID,
-                       this._ssn,
-                       this._country,
-                       this._EUCertificateNo,
-                       this._passportNo,
-                       true
-                    );
-                }
-                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version5)
-                {
-                    dsf = opusMain.DentalWebService.TandenCheckPatient_V6(
-                       opusMain.ActiveBusiness.ActorID,
-                       opusMain.ActiveBusiness.ClinicNo,
-                       opusMain.ActiveBusiness.OrgNo,
-                       _actorID,
-                       this._ssn,
-                       this._country,
-                       this._EUCertificateNo,
-                       this._passportNo,
-                       true
-                    );
-                }
-                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version6)
-                {
-                    dsf = opusMain.DentalWebService.TandenCheckPatient_V7(
-                       opusMain.ActiveBusiness.ActorID,
-                       opusMain.ActiveBusiness.ClinicNo,
-                       opusMain.ActiveBusiness.OrgNo,
-                       _actorID,
-                       this._ssn,
-                       this._country,
-                       this._EUCertificateNo,
-                       this._passportNo,
-                       true
-                    );
-                }
-                else if (opusMain.App.FKServiceVersion == FKServiceVersion.Version7)
-                {
-                    dsf = opusMain.DentalWebService.TandenCheckPatient_V8(
-                       opusMain.ActiveBusiness.ActorID,
-                       opusMain.ActiveBusiness.ClinicNo,
-                       opusMain.ActiveBusiness.OrgNo,
-                       _actorID,
-                       this._ssn,
-                       this._country,
-                       this._EUCertificateNo,
-                       this._passportNo,
-                       true
-                    );
-                }
-
-                // The status window is closed before the form is refilled. The catch closes it
-                // too, so it never stays open after a failure.
-                frmssi.Close();
-
-                // The form is reloaded from stored data after the check. This call may itself show
-                // the create controls, so the lines below then set them again from the response.
-                this.FillFormData(_actorID);
-
-                // Registration is decided from the fresh response, not from the reloaded row. If
-                // the response holds no patient row, the patient counts as registered and the
-                // create controls are hidden.
-                if (dsf.Tables["SeFKPatientActor"].Rows.Count > 0 && !dsf.Tables["SeFKPatientActor"].Rows[0]["FkRegistered"].NotDBNullBool())
-                {
-                    isRegistred = false;
-                }
-
-                // Visa Skapa FK-patient knapp om patienten inte registrerad hos FK...
-                this.cmdCreatePatient.Visible = !isRegistred;
-                this.lblError.Visible = !isRegistred;
-                this.lblCreatePatient.Visible = !isRegistred;
-
-                // Informera att uppgifter har ändrats
-                opusMain.RefreshActiveCustomer(this, OPUS.Global.enumCustomerChangedType.InsuranceChanged);
-            }
-            catch (Exception ex)
-            {
-                frmssi.Close();
-                HandleError(ex);
-            }
-        }
-
         private bool CheckForeignID()
         {
             // This matches digits with at most one hyphen between them, such as "12345678-1234".
@@ -1153,42 +1007,6 @@ namespace OPUS.UI.Dental
         }
 
         // Open TVR via context menu.
-        private void mnuOpenTVR_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenTVR();
-            }
-            catch (Exception ex)
-            {
-                this.HandleError(ex);
-            }
-
-        }
-
-        private void OpenTVR()
-        {
-            // Both values come from the row that owns the current cell, not from the selection, so
-            // right-clicking without first clicking a cell opens the claim of whichever row still
-            // holds the current cell. The hidden SeClaimMessageID and PreAssessmentClaimStatus
-            // columns exist only to feed this lookup.
-            int seClaimMessageID = (int)gridExtendedInfo["SeClaimMessageID", gridExtendedInfo.CurrentCell.OwningRow.Index].Value;
-            int preAssessmentStatus = Functions.NotDBNullInt(gridExtendedInfo["PreAssessmentClaimStatus", gridExtendedInfo.CurrentCell.OwningRow.Index].Value);
-
-            OPUS.Global.PatientHandler pat = (OpusPatient)OPUS.Global.OpusGlobal.Instance().ActiveCustomerHandler;
-
-            // A pre-assessment status of 0 opens the claim read-only as sent. Any other value
-            // opens the corrected view.
-            if (preAssessmentStatus == 0)
-            {
-                _uiSeTVR2008.OpenTVR2008(seClaimMessageID, pat, OPUS.Main.FKClaimMode.View);
-            }
-            else
-            {
-                _uiSeTVR2008.OpenTVR2008(seClaimMessageID, pat, OPUS.Main.FKClaimMode.ViewCorrected);
-            }
-        }
-
         /// <summary>
         /// If one resource is missing, the remaining captions keep their designer text. The error
         /// is only traced and never shown.
@@ -2119,7 +1937,6 @@ namespace OPUS.UI.Dental
             this.cmdCheckPatient.Text = "Update from SIO";
             this.cmdCheckPatient.TextAlign = System.Drawing.ContentAlignment.MiddleRight;
             this.cmdCheckPatient.UseVisualStyleBackColor = false;
-            this.cmdCheckPatient.Click += new System.EventHandler(this.checkPatient_Click);
             // 
             // gridExtendedInfo
             // 
@@ -2173,7 +1990,6 @@ namespace OPUS.UI.Dental
             this.mnuOpenTVR.Name = "mnuOpenTVR";
             this.mnuOpenTVR.Size = new System.Drawing.Size(199, 22);
             this.mnuOpenTVR.Text = "Visa ersättningsbegäran";
-            this.mnuOpenTVR.Click += new System.EventHandler(this.mnuOpenTVR_Click);
             // 
             // rbtAll
             // 

@@ -114,24 +114,6 @@ namespace OPUS.Server.Facade
 
         }
 
-        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.GetExtendedSeFKInfoByActorID(actorID);
-
-        }
-
-        public DataSet GetSeFKPatientByActorID(int actorID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.GetSeFKPatientByActorID(actorID);
-
-        }
-
         public DataSet GetSeFKResponseMessageByID(int messageID)
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();

@@ -242,5 +242,23 @@ namespace OPUS.Server.Facade
             return tandenFacade.UpdateSePreDefDentalContract(updatedDataSet);
 
         }
+
+        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetExtendedSeFKInfoByActorID(actorID);
+
+        }
+
+        public DataSet GetSeFKPatientByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeFKPatientByActorID(actorID);
+
+        }
     }
 }

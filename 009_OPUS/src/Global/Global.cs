@@ -50,7 +50,9 @@ namespace OPUS.Global
         /// renumbered.
         /// </summary>
         FKTvr2008Changed = 11,
-        EmergencyLoginActivated = 12
+        EmergencyLoginActivated = 12,
+        // new: 018's frmSeFKPatientActor tells the main window that the patient's FK insurance data changed
+        InsuranceChanged = 13
 
     }
 

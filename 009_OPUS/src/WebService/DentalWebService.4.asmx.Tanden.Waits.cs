@@ -181,20 +181,6 @@ namespace OPUS.WebService
             return d.GetSeFKResponseMessageByID(messageID);
         }
 
-        public DataSet GetSeFKPatientByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeFKPatientByActorID(actorID);
-        }
-
-        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetExtendedSeFKInfoByActorID(actorID);
-        }
-
         public DataSet GetSeDentalCareContractByActorID(int actorID)
         {
             Dental d = new Dental();

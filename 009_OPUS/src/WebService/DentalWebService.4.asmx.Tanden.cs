@@ -88,5 +88,19 @@ namespace OPUS.WebService
             d.LoginInfo = LoginInfo;
             return d.UpdateSePreDefDentalContract(updatedDataSet);
         }
+
+        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetExtendedSeFKInfoByActorID(actorID);
+        }
+
+        public DataSet GetSeFKPatientByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeFKPatientByActorID(actorID);
+        }
     }
 }

@@ -19,6 +19,15 @@ namespace OPUS.BusinessLogic.Enums
         V4 = VersionFKInterface2b_2,
         V5 = VersionFKInterface2b_3,
         V6 = VersionFKInterface2b_5,
-        V7 = VersionFKInterface2b_8
+        V7 = VersionFKInterface2b_8,
+        // Version1..Version7: the same versions under the names of 018's frmSeFKPatientActor, which calls the web
+        // methods numbered one higher (Version1 -> TandenCheckPatient_V2/TandenRegisterPatient_V2 ... Version7 -> _V8)
+        Version1 = VersionFKInterface2ab_1,
+        Version2 = VersionFKInterface2ab_2,
+        Version3 = VersionFKInterface2b_1,
+        Version4 = VersionFKInterface2b_2,
+        Version5 = VersionFKInterface2b_3,
+        Version6 = VersionFKInterface2b_5,
+        Version7 = VersionFKInterface2b_8
     }
 }

@@ -1,6 +1,7 @@
-// Written from its callers: 019 Dental.GetSePreDefDentalContractByBusinessID/UpdateSePreDefDentalContract (the
-// unversioned members that 009 DentalWebService hands on for 018's frmSePreDefDentalContract). They stood nowhere;
-// they follow their _V2 twins in TandenFacade.37.cs over the unversioned TandenFetcher/TandenModifier members.
+// Written from their callers: the unversioned 019 Dental members that 009 DentalWebService hands on for 018's
+// frmSePreDefDentalContract (GetSePreDefDentalContractByBusinessID, UpdateSePreDefDentalContract) and
+// frmSeFKPatientActor (GetSeFKPatientByActorID, GetExtendedSeFKInfoByActorID). They stood nowhere; they follow their
+// _V2 twins (TandenFacade.37.cs, TandenFacadeV2.cs) over the unversioned TandenFetcher/TandenModifier members.
 using System;
 using System.Data;
 
@@ -37,6 +38,32 @@ namespace OPUS.DataAccess.Dental
 				}
 			}
 			return updatedDataSet;
+		}
+	
+		public virtual DataSet GetSeFKPatientByActorID(int actorID)
+		{
+			try
+			{
+				var tw = new TandenFetcher { LoginInfo = LoginInfo };
+				return tw.GetSeFKPatientByActorID(actorID);
+			}
+			catch (Exception)
+			{
+				return null;
+			}
+		}
+
+		public virtual DataSet GetExtendedSeFKInfoByActorID(int actorID)
+		{
+			try
+			{
+				var tw = new TandenFetcher { LoginInfo = LoginInfo };
+				return tw.GetExtendedSeFKInfoByActorID(actorID);
+			}
+			catch (Exception)
+			{
+				return null;
+			}
 		}
 	}
 }
