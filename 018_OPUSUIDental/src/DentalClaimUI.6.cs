@@ -127,6 +127,20 @@ namespace OPUS.UI.Dental
 		
         
 
+
+		/// <summary>
+		/// Open dialog to create pre defined dental contracts.
+		/// </summary>
+		public void OpenPreDefDentalContract(){
+			frmSePreDefDentalContract predefdc = new frmSePreDefDentalContract();
+			predefdc.Show();
+		}
+
+		public void OpenFKPatientActor(Form senderForm, int actorID)
+		{
+			frmSeFKPatientActor fspa=new frmSeFKPatientActor(actorID);
+			fspa.ShowDialog(senderForm);
+		}
 	}
 
 

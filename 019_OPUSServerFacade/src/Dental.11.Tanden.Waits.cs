@@ -114,40 +114,12 @@ namespace OPUS.Server.Facade
 
         }
 
-        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.GetExtendedSeFKInfoByActorID(actorID);
-
-        }
-
-        public DataSet GetSeFKPatientByActorID(int actorID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.GetSeFKPatientByActorID(actorID);
-
-        }
-
         public DataSet GetSeFKResponseMessageByID(int messageID)
         {
             OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
             tandenFacade.LoginInfo = this.LoginInfo;
 
             return tandenFacade.GetSeFKResponseMessageByID(messageID);
-
-        }
-
-        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
-        {
-
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-
-            return tandenFacade.UpdateSePreDefDentalContract(updatedDataSet);
 
         }
 

@@ -193,6 +193,8 @@ namespace OPUS.UI.General
         Journal,
         // 006's PerioStatisticsViewModel prints its statistics list (rptDynamicDataset) with this type; stands nowhere: new.
         ThermalPrint,
+        // 018's frmPaymentSpecification prints the payment specification (rptPaymentSpecification) with it; new.
+        NoETK,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
         // 007's modFaktura prints the Finnish gathered invoice (rptFSamling, "kassasamling") with it: the GatheredInvoice type.

@@ -81,5 +81,26 @@ namespace OPUS.WebService
 
 
 
+
+        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.UpdateSePreDefDentalContract(updatedDataSet);
+        }
+
+        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetExtendedSeFKInfoByActorID(actorID);
+        }
+
+        public DataSet GetSeFKPatientByActorID(int actorID)
+        {
+            Dental d = new Dental();
+            d.LoginInfo = LoginInfo;
+            return d.GetSeFKPatientByActorID(actorID);
+        }
     }
 }
