@@ -65,7 +65,7 @@ namespace OPUS.UI.Main
                     // empty actor name.
                     if (userTable.Rows.Count != 0)
                     {
-                        actorName = new User(userTable.Rows[0]).UserName;
+                        actorName = new OPUS.Data.Main.User(userTable.Rows[0]).UserName;
                     }
                     else
                     {

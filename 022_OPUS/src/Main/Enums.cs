@@ -495,7 +495,11 @@ namespace OPUS.Main
         Apply = Modify,
         ChkNewGraphics = Modify,
         // 055's frmScheduler: the right to send SMS/e-mail reminders, an executing right.
-        SendAccess = Execute
+        SendAccess = Execute,
+        // 032's PasswordControler asks these of the change-password dialog: ADD_EDIT (the user's own employee or
+        // business) is AddEdit; ADD_EDIT_OR_REJECT (another's) adds the right to remove (reject) a password, Delete.
+        ADD_EDIT = AddEdit,
+        ADD_EDIT_OR_REJECT = AddEdit | Delete
     }
 
     [Serializable]

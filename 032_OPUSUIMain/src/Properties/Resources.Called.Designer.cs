@@ -381,6 +381,21 @@ namespace OPUS.UI.Main.Properties {
                 return ResourceManager.GetString("dialogChangePassword_Text", resourceCulture);
             }
         }
+        public static string frmChangePassword_chkDeletePassword_Text {
+            get {
+                return ResourceManager.GetString("frmChangePassword_chkDeletePassword_Text", resourceCulture);
+            }
+        }
+        public static string frmChangePassword_lblNewPassword_Text {
+            get {
+                return ResourceManager.GetString("frmChangePassword_lblNewPassword_Text", resourceCulture);
+            }
+        }
+        public static string frmChangePassword_lblOldPassword_Text {
+            get {
+                return ResourceManager.GetString("frmChangePassword_lblOldPassword_Text", resourceCulture);
+            }
+        }
         public static string frm71ReadinessCheck_Title {
             get {
                 return ResourceManager.GetString("frm71ReadinessCheck_Title", resourceCulture);
