@@ -300,7 +300,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'UIMain' could not be found
+        // waits for: 'OpusPWType' does not contain a definition for 'ActiveEmployee'
         private bool OpusGlobal_CheckActiveUserPassword()
         {
             bool bRetVal = false;
@@ -350,46 +350,6 @@ namespace OPUS.Main
                 return false;
             }
         }
-
-        // waits for: The type or namespace name 'UIMain' could not be found
-        private bool OpusGlobal_CheckEmployeePassword(int employeeID)
-        {
-            bool bRetVal = false;
-            try
-            {
-                UIMain ui = new UIMain();
-
-                bRetVal = ui.CheckPassword(OpusPWType.Employee, employeeID);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                bRetVal = false;
-            }
-
-            return bRetVal;
-        }
-
-        // waits for: The type or namespace name 'UIMain' could not be found
-        private bool OpusGlobal_CheckBusinessPassword(int businessID)
-        {
-            bool bRetVal = false;
-            try
-            {
-                UIMain ui = new UIMain();
-
-                bRetVal = ui.CheckPassword(OpusPWType.Business, businessID);
-                
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                bRetVal = false;
-            }
-
-            return bRetVal;
-        }
-
 
         // waits for: 'frmOPUS' does not contain a definition for 'OpenNatRegSearch' and no accessible extension method 'OpenNatRegSearch' accepting a first argument of type 'frmOPUS' could be found
         private NatRegSearchResult OpusGlobal_OpenNatRegSearch(object sender, OpusSearchEventArgs e)

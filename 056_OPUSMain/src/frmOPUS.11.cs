@@ -500,6 +500,43 @@ namespace OPUS.Main
         }
 
 
+        private bool OpusGlobal_CheckEmployeePassword(int employeeID)
+        {
+            bool bRetVal = false;
+            try
+            {
+                UIMain ui = new UIMain();
+
+                bRetVal = ui.CheckPassword(OpusPWType.Employee, employeeID);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                bRetVal = false;
+            }
+
+            return bRetVal;
+        }
+
+        private bool OpusGlobal_CheckBusinessPassword(int businessID)
+        {
+            bool bRetVal = false;
+            try
+            {
+                UIMain ui = new UIMain();
+
+                bRetVal = ui.CheckPassword(OpusPWType.Business, businessID);
+                
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                bRetVal = false;
+            }
+
+            return bRetVal;
+        }
+
         private CustomerSearchResult OpusGlobal_OpenSearch(object sender, OpusSearchEventArgs e)
         {
             return this.OpenSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch, e.SearchField, e.SearchTerm, e.SearchType);

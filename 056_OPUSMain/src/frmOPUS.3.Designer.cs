@@ -1144,6 +1144,7 @@ namespace OPUS.Main
             this.mnuBusinessPassword.Name = "mnuBusinessPassword";
             this.mnuBusinessPassword.Size = new Size(239, 22);
             this.mnuBusinessPassword.Text = "Change business password";
+            this.mnuBusinessPassword.Click += new System.EventHandler(mnuBusinessPassword_Click);
             //
             // mnuMaterials
             //

@@ -52,37 +52,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'UIMain' could not be found
-        private void mnuBusinessPassword_Click(object sender, EventArgs e)
-        {
-            new UIMain().ChangePassword(OpusPWType.Business);
-        }
-
-        // waits for: The type or namespace name 'UIMain' could not be found
-        private void mnuGlbBusinessPassword1_Click(object sender, EventArgs e)
-        {
-            // -1 and "-1" are passed where no particular record is being checked.
-            new UIMain().CheckPassword(OpusPWType.Business, -1, "-1", -1, "-1");
-        }
-
-        // waits for: The type or namespace name 'UIMain' could not be found
-        private void mnuGlbBusinessPassword3_Click(object sender, EventArgs e)
-        {
-            new UIMain().CheckPassword(OpusPWType.Business3, -1, "-1", -1, "-1");
-        }
-
-        // waits for: The type or namespace name 'UIMain' could not be found
-        private void mnuGlbBusinessPassword4_Click(object sender, EventArgs e)
-        {
-            new UIMain().CheckPassword(OpusPWType.Business4, -1, "-1", -1, "-1");
-        }
-
-        // waits for: The type or namespace name 'UIMain' could not be found
-        private void mnuEmployeePassword_Click(object sender, EventArgs e)
-        {
-            new UIMain().ChangePassword(OpusPWType.Employee);
-        }
-
         // waits for: The name 'OpenPatientNotepad' does not exist in the current context
         private void mnuNotes_Click(object sender, EventArgs e)
         {

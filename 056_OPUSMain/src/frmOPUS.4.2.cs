@@ -130,10 +130,32 @@ namespace OPUS.Main
 
         #endregion
         #region mnuBusinessPassword_Click
-
+        private void mnuBusinessPassword_Click(object sender, EventArgs e)
+        {
+            new UIMain().ChangePassword(OpusPWType.Business);
+        }
         #endregion
         #region Passwords
+        private void mnuGlbBusinessPassword1_Click(object sender, EventArgs e)
+        {
+            // -1 and "-1" are passed where no particular record is being checked.
+            new UIMain().CheckPassword(OpusPWType.Business, -1, "-1", -1, "-1");
+        }
 
+        private void mnuGlbBusinessPassword3_Click(object sender, EventArgs e)
+        {
+            new UIMain().CheckPassword(OpusPWType.Business3, -1, "-1", -1, "-1");
+        }
+
+        private void mnuGlbBusinessPassword4_Click(object sender, EventArgs e)
+        {
+            new UIMain().CheckPassword(OpusPWType.Business4, -1, "-1", -1, "-1");
+        }
+
+        private void mnuEmployeePassword_Click(object sender, EventArgs e)
+        {
+            new UIMain().ChangePassword(OpusPWType.Employee);
+        }
         #endregion
         #region Other, Free text record
 

@@ -386,7 +386,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'UIMain' does not exist in the namespace 'OPUS.UI.Main'
+        // waits for: 'OpusPWType' does not contain a definition for 'Prescription'
         private bool CheckPassword()
         {
             UI.Main.UIMain main = new UI.Main.UIMain();

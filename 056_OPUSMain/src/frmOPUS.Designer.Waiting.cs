@@ -376,8 +376,6 @@ namespace OPUS.Main
             this.mnuSfmSync.Click += new System.EventHandler(this.mnuSfmSync_Click);
             // line 1389
             this.mnuSfmResetPin.Click += new System.EventHandler(this.mnuSfmResetPin_Click);
-            // line 1134
-            this.mnuBusinessPassword.Click += new System.EventHandler(mnuBusinessPassword_Click);
         }
 
         // frmOPUS.4.Designer.cs
@@ -420,14 +418,6 @@ namespace OPUS.Main
         // frmOPUS.Written.cs
         private void WaitingHandlers_frmOPUS_Written_cs()
         {
-            // line 125
-            this.mnuEmployeePassword.Click += new EventHandler(this.mnuEmployeePassword_Click);
-            // line 158 (after the lines above were moved)
-            this.mnuGlbBusinessPassword1.Click += new EventHandler(this.mnuGlbBusinessPassword1_Click);
-            // line 159 (after the lines above were moved)
-            this.mnuGlbBusinessPassword3.Click += new EventHandler(this.mnuGlbBusinessPassword3_Click);
-            // line 160 (after the lines above were moved)
-            this.mnuGlbBusinessPassword4.Click += new EventHandler(this.mnuGlbBusinessPassword4_Click);
             // line 51 (after the lines above were moved)
             _objGlobal.DelCheckNecessaryFKParameters = OpusGlobal_CheckNecessaryFKParameters;
             // line 50 (after the lines above were moved)

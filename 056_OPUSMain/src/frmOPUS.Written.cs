@@ -55,6 +55,8 @@ namespace OPUS.Main
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
             _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
+            _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
+            _objGlobal.CheckBusinessPassword = OpusGlobal_CheckBusinessPassword;
 
             SetPermissions();
             Translate();
@@ -120,6 +122,7 @@ namespace OPUS.Main
             SetUp(this.mnuArchiveSetup, "mnuArchiveSetup", "Archive");
             SetUp(this.mnuStatus2, "mnuStatus2", "Status");
             SetUp(this.mnuEmployeePassword, "mnuEmployeePassword", "Password");
+            this.mnuEmployeePassword.Click += new EventHandler(this.mnuEmployeePassword_Click);
             SetUp(this.mnuAccountingSoftware1, "mnuAccountingSoftware1", "Accounting software");
             SetUp(this.mnuEmailSettings, "mnuEmailSettings", "E-mail settings");
             SetUp(this.mnuExternalServicesThisProvider, "mnuExternalServicesThisProvider", "External services");
@@ -155,6 +158,9 @@ namespace OPUS.Main
             SetUp(this.mnuGlbBusinessPassword1, "mnuGlbBusinessPassword1", "Password 1");
             SetUp(this.mnuGlbBusinessPassword3, "mnuGlbBusinessPassword3", "Password 3");
             SetUp(this.mnuGlbBusinessPassword4, "mnuGlbBusinessPassword4", "Password 4");
+            this.mnuGlbBusinessPassword1.Click += new EventHandler(this.mnuGlbBusinessPassword1_Click);
+            this.mnuGlbBusinessPassword3.Click += new EventHandler(this.mnuGlbBusinessPassword3_Click);
+            this.mnuGlbBusinessPassword4.Click += new EventHandler(this.mnuGlbBusinessPassword4_Click);
             this.menuOptActiveEnterprise.DropDownItems.AddRange(new ToolStripItem[] {
             this.mnuActiveCompanyInfo, this.mnuOptionsThisCompany, this.mnuTreatmentGroups, this.mnuActiveEnterpriseTreatmentGroups,
             this.mnuDentalRecordTexts, this.mnuAppmtsRecallSetup2, this.mnuExternalServicesBusiness, this.mnuBusinessDimensions, this.menuPassword });
