@@ -8,7 +8,6 @@ using OPUS.UI.General;
 using OPUS.UI.Main.Helper;
 using OPUS.UI.Main.ExternalService;
 using OPUS.DataAccess.Main.ExternalService;
-using OPUS.DataAccess.Main.PermissionFilter;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.Extensions;
 using OPUS.Crypto;

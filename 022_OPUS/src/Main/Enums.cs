@@ -499,7 +499,15 @@ namespace OPUS.Main
         // 032's PasswordControler asks these of the change-password dialog: ADD_EDIT (the user's own employee or
         // business) is AddEdit; ADD_EDIT_OR_REJECT (another's) adds the right to remove (reject) a password, Delete.
         ADD_EDIT = AddEdit,
-        ADD_EDIT_OR_REJECT = AddEdit | Delete
+        ADD_EDIT_OR_REJECT = AddEdit | Delete,
+        // 032's ctrlPermissionEntity (a rights row: Read, Create, Modify, Delete, View and Yes boxes) names the first six
+        // rights in capitals; ACCESS is its View box.
+        READ = Read,
+        CREATE = Create,
+        MODIFY = Modify,
+        DELETED = Delete,
+        ACCESS = View,
+        YES = Yes
     }
 
     [Serializable]
