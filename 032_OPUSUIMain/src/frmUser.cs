@@ -27,7 +27,7 @@ using OpusGlobal = OPUS.Global.OpusGlobal;
 
 namespace OPUS.UI.Main
 {
-    public class frmUser : frmBase
+    public partial class frmUser : frmBase
     {
         #region Fields
 
@@ -195,12 +195,12 @@ namespace OPUS.UI.Main
         {
             _opusSetting = new OpusSetting(false);
             _settingShowOnlyActiveUsers = (Boolean)_opusSetting.GetSetting(
-                (int)ModuleType.Standard, (byte)Setting.ShowOnlyActiveUsers, SettingType.Database);
+                9000, (byte)OtherSettings.HideInactiveUsersFromList, SettingType.Application);
 
             chkHideInactive.Checked = _settingShowOnlyActiveUsers;
 
             _settingUsePKILogin = (Boolean)_opusSetting.GetSetting(
-                (int)ModuleType.Standard, (byte)Setting.UsepkiLogin, SettingType.Database);
+                9000, (byte)OtherSettings.UsePKILogin, SettingType.Application);
             chkUsePKIlogin.Visible = _settingUsePKILogin;
         }
 
@@ -2978,90 +2978,12 @@ namespace OPUS.UI.Main
 
         #endregion
 
-        /// <summary>
-        /// Replaces the user groups in the database, either from the built-in defaults or from a
-        /// chosen file, then reloads the whole form. Pending edits must be saved or discarded
-        /// first.
-        /// </summary>
-        private void cmdRestoreDefaultUserGroups_Click(object sender, EventArgs e)
-        {
-            if (OkToLeave())
-            {
-                DialogResult res = UserMessage.ShowWarningQuestion(
-                    this, _resRestoreDefaultUserGroups);
-                this.Refresh();
-
-                if (res == DialogResult.Yes)
-                {
-                    Cursor oldcursor = Cursor.Current;
-                    Cursor.Current = Cursors.WaitCursor;
-
-                    try
-                    {
-                        OpusGlobal globals = OpusGlobal.Instance();
-
-                        DialogResult res2 = UserMessage.ShowQuestion(Properties.Resources.UpdateGroupsFromExternSupply);
-
-                        // "No" applies the built-in defaults for this build. "Yes" lets the user
-                        // pick a file holding UserGroup and Permission tables.
-                        if (res2 == DialogResult.No)
-                        {
-                            globals.MainWebService.SpecialFunctionUpdate(eSpecialFunctionCategory.SetActiveUsergroups, globals.App.Build,
-                                                                         eSpecialFunctionUpdateOption.CurrentDBReplaceAll);
-                        }
-                        else
-                        {
-                            System.Windows.Forms.OpenFileDialog lOpenFileDialog = new OpenFileDialog();
-                            var dialogResult = lOpenFileDialog.ShowDialog();
-
-                            if (dialogResult == DialogResult.OK)
-                            {
-                                var fileData = new DataSet();
-                                OPUS.General.DBFunctions.FillAccessTable(fileData, lOpenFileDialog.FileName, "UserGroup", true);
-                                OPUS.General.DBFunctions.FillAccessTable(fileData, lOpenFileDialog.FileName, "Permission", true);
-
-                                DataTable dt = fileData.Tables["Permission"];
-
-                                DataRow[] foundRows;
-                                // Permission rows for this entity are removed from the imported
-                                // data before it is sent, so the import never replaces them.
-                                foundRows = dt.Select("PermissionEntity_ID=" + Entity.OPXHelsedirektoratetMainKITab.GetHashCode().ToString());
-
-                                // Delete Permission with Permissionentityid 117 from datatable
-                                for (int i = 0; i < foundRows.Length; i++)
-                                {
-                                    DataRow row = foundRows[i];
-                                    fileData.Tables["Permission"].Rows.Remove(row);
-                                }
-
-                                globals.MainWebService.SpecialFunctionUpdate(eSpecialFunctionCategory.SetActiveUsergroups, fileData,
-                                                                             eSpecialFunctionUpdateOption.CurrentDBReplaceAll);
-                            }
-                        }
-
-                        // Groups and links may have changed on the server, so both data sets are
-                        // fetched again.
-                        Reload();
-                    }
-                    catch (Exception ex)
-                    {
-                        Trace.WriteLine("Exception: " + ex.Message);
-                        this.HandleError(ex);
-                    }
-                    finally
-                    {
-                        Cursor.Current = oldcursor;
-                    }
-                }
-            }
-        }
-
         private void cmdSettings_Click(object sender, EventArgs e)
         {
             // The values from before the dialog opens are kept, so a change can be detected once
             // it closes.
-            int oldnoOfPwdsToCheck = (int)_opusSetting.GetSetting((int)ModuleType.Standard, (byte)Setting.NoOfPwdsToCheck, SettingType.Database);
-            bool oldNoOfPwdChk = (bool)_opusSetting.GetSetting((int)ModuleType.Standard, (byte)Setting.NoOfPwdChk, SettingType.Database);
+            int oldnoOfPwdsToCheck = (int)_opusSetting.GetSetting(9000, (byte)OtherSettings.StrongPasswordExpiresMonth, SettingType.Application);
+            bool oldNoOfPwdChk = (bool)_opusSetting.GetSetting(9000, (byte)OtherSettings.UseStrongPasswordExpires, SettingType.Application);
 
             frmUserSettings frm = new frmUserSettings(this);
             DialogResult dr = frm.ShowDialog(this);
@@ -3073,8 +2995,8 @@ namespace OPUS.UI.Main
                 SetModified(true);
 
                 //if settingdays was changed and settings is changed to change all users, update every user.
-                int newnoOfPwdsToCheck = (int)_opusSetting.GetSetting((int)ModuleType.Standard, (byte)Setting.NoOfPwdsToCheck, SettingType.Database);
-                bool newNoOfPwdChk = (bool)_opusSetting.GetSetting((int)ModuleType.Standard, (byte)Setting.NoOfPwdChk, SettingType.Database);
+                int newnoOfPwdsToCheck = (int)_opusSetting.GetSetting(9000, (byte)OtherSettings.StrongPasswordExpiresMonth, SettingType.Application);
+                bool newNoOfPwdChk = (bool)_opusSetting.GetSetting(9000, (byte)OtherSettings.UseStrongPasswordExpires, SettingType.Application);
 
                 // A bulk expiry update of all active users is sent only when the history check is
                 // on and either setting changed. The -1 stands for all users, in contrast with
@@ -3609,7 +3531,7 @@ namespace OPUS.UI.Main
         {
                 // The choice is saved as a database setting straight away, so it persists without
                 // pressing Save.
-                _opusSetting.SaveSetting((int) ModuleType.Standard, (byte) Setting.ShowOnlyActiveUsers, chkHideInactive.Checked);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.HideInactiveUsersFromList, chkHideInactive.Checked);
                 _settingShowOnlyActiveUsers = chkHideInactive.Checked;
                 FillUserLists(chkHideInactive.Checked);
         }
@@ -3683,12 +3605,12 @@ namespace OPUS.UI.Main
         private void UpdateSelectedUserPasswordExpiry(int userID)
         {
             Boolean _settingForceUpdatePasswords = (bool)_opusSetting.GetSetting(
-                (int)ModuleType.Standard, (byte)Setting.NoOfPwdChk, SettingType.Database);
+                9000, (byte)OtherSettings.UseStrongPasswordExpires, SettingType.Application);
 
             if (_settingForceUpdatePasswords)
             {
                 int _settingNoOfPwdsToCheck = (int)_opusSetting.GetSetting(
-                    (int)ModuleType.Standard, (byte)Setting.NoOfPwdsToCheck, SettingType.Database);
+                    9000, (byte)OtherSettings.StrongPasswordExpiresMonth, SettingType.Application);
 
                 OpusGlobal.Instance().MainWebService.UpdateActiveUsersPasswordExpiry(_settingNoOfPwdsToCheck, userID);
             }
@@ -4509,7 +4431,6 @@ namespace OPUS.UI.Main
             this.cmdRestoreDefaultUserGroups.TabIndex = 4;
             this.cmdRestoreDefaultUserGroups.Text = "Restore default usergroups";
             this.cmdRestoreDefaultUserGroups.UseVisualStyleBackColor = false;
-            this.cmdRestoreDefaultUserGroups.Click += new System.EventHandler(this.cmdRestoreDefaultUserGroups_Click);
             // 
             // cmdSettings
             // 

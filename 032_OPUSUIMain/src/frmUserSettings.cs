@@ -74,16 +74,16 @@ namespace OPUS.UI.Main
         private void GetSettings()
         {
             _opusSetting = new OPUS.Global.OpusSetting(false);
-            _settingStrongPasswordExpires = (int)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.STRONGPASSWORDEXPIRESMONTH, SettingType.MACHINE_USER);
-            _settingUseStrongPassword = (bool)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USESTRONGPASSWORD, SettingType.MACHINE_USER);
-            _settingUseStrongPasswordExpires = (bool)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USESTRONGPASSWORDEXPIRES, SettingType.MACHINE_USER);
-            _settingUserInactivityExpiresMinutes = (int)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USERINACTIVITYEXPIRESMINUTES, SettingType.MACHINE_USER);
-            _settingUseUserInactivityExpires = (bool)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USEUSERINACTIVITYEXPIRES, SettingType.MACHINE_USER);
-            _settingFailedLogins = (int)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.FAILEDLOGINS, SettingType.MACHINE_USER);
-            _settingUseFailedLogins = (bool)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USEFAILEDLOGINS, SettingType.MACHINE_USER);
-            _settingShortestPeriodPasswordChange = (int)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.SHORTESTPERIODPASSWORDCHANGE, SettingType.MACHINE_USER);
-            _settingUseShortestPeriodPasswordChange = (bool)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USESHORTESTPERIODPASSWORDCHANGE, SettingType.MACHINE_USER);
-            _settingUsePKILogin = (bool)_opusSetting.GetSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USEPKILOGIN, SettingType.MACHINE_USER);
+            _settingStrongPasswordExpires = (int)_opusSetting.GetSetting(9000, (byte)OtherSettings.StrongPasswordExpiresMonth, SettingType.Application);
+            _settingUseStrongPassword = (bool)_opusSetting.GetSetting(9000, (byte)OtherSettings.UseStrongPassword, SettingType.Application);
+            _settingUseStrongPasswordExpires = (bool)_opusSetting.GetSetting(9000, (byte)OtherSettings.UseStrongPasswordExpires, SettingType.Application);
+            _settingUserInactivityExpiresMinutes = (int)_opusSetting.GetSetting(9000, (byte)OtherSettings.InactiveUserExpiresMinutes, SettingType.Application);
+            _settingUseUserInactivityExpires = (bool)_opusSetting.GetSetting(9000, (byte)OtherSettings.UseInactiveUserExpires, SettingType.Application);
+            _settingFailedLogins = (int)_opusSetting.GetSetting(9000, (byte)OtherSettings.MaxFailedLogins, SettingType.Application);
+            _settingUseFailedLogins = (bool)_opusSetting.GetSetting(9000, (byte)OtherSettings.UseMaxFailedLogins, SettingType.Application);
+            _settingShortestPeriodPasswordChange = (int)_opusSetting.GetSetting(9000, (byte)OtherSettings.ShortestPeriodPasswordChange, SettingType.Application);
+            _settingUseShortestPeriodPasswordChange = (bool)_opusSetting.GetSetting(9000, (byte)OtherSettings.UseShortestPeriodPasswordChange, SettingType.Application);
+            _settingUsePKILogin = (bool)_opusSetting.GetSetting(9000, (byte)OtherSettings.UsePKILogin, SettingType.Application);
         }
         #endregion Private Methods
 
@@ -339,16 +339,16 @@ namespace OPUS.UI.Main
 
                 // All settings are written before the provider type is stored, so they stay saved
                 // even when the provider change fails below.
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USESTRONGPASSWORD, chkUseStrongPassword.Checked);
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USESTRONGPASSWORDEXPIRES, chkPasswordExpires.Checked);
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.STRONGPASSWORDEXPIRESMONTH, (int)upDownExpireMonth.SelectedItem);
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USERINACTIVITYEXPIRESMINUTES, (int)upDownInactivityMinutes.Value);
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USEUSERINACTIVITYEXPIRES, chkLogoutUserInactive.Checked);
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.FAILEDLOGINS, (int)upFailedLogins.Value);
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USEFAILEDLOGINS, chkFailedLogins.Checked);
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.SHORTESTPERIODPASSWORDCHANGE, (int)upDownShortestPeriodPasswordChange.Value);
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USESHORTESTPERIODPASSWORDCHANGE, chkShortestPeriodPasswordChange.Checked);
-                _opusSetting.SaveSetting((int)OpusSetting.SettingSection.USERS, (byte)OpusSetting.USERS.ENUM.USEPKILOGIN, chkUsePKILogin.Checked);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.UseStrongPassword, chkUseStrongPassword.Checked);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.UseStrongPasswordExpires, chkPasswordExpires.Checked);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.StrongPasswordExpiresMonth, (int)upDownExpireMonth.SelectedItem);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.InactiveUserExpiresMinutes, (int)upDownInactivityMinutes.Value);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.UseInactiveUserExpires, chkLogoutUserInactive.Checked);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.MaxFailedLogins, (int)upFailedLogins.Value);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.UseMaxFailedLogins, chkFailedLogins.Checked);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.ShortestPeriodPasswordChange, (int)upDownShortestPeriodPasswordChange.Value);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.UseShortestPeriodPasswordChange, chkShortestPeriodPasswordChange.Checked);
+                _opusSetting.SaveSetting(9000, (byte)OtherSettings.UsePKILogin, chkUsePKILogin.Checked);
 
                 try
                 {

@@ -298,7 +298,12 @@ namespace OPUS.Main
         OpusMembershipProvider = 1,
         DomainMembershipProvider = 2,
         OpusProvider = OpusMembershipProvider,
-        AdProvider = DomainMembershipProvider
+        AdProvider = DomainMembershipProvider,
+        // 032's frmUser/frmUserSettings name the providers so: none chosen, the program's own, the domain's.
+        Undefined = None,
+        Opus = OpusMembershipProvider,
+        Domain = DomainMembershipProvider,
+        Active_Directory = DomainMembershipProvider
     }
 
     [Serializable]
@@ -507,7 +512,12 @@ namespace OPUS.Main
         MODIFY = Modify,
         DELETED = Delete,
         ACCESS = View,
-        YES = Yes
+        YES = Yes,
+        // 032's frmUser asks ReadOnly (Read) where the chosen user is the user logged in and Locked of its new, delete
+        // and list controls and of saving another user (its "all access"); frmUserSettings asks SaveUser of its
+        // directory box: the rights of a read/full-control entity (UserGroup_R_FC), so full control.
+        Locked = FullControl,
+        SaveUser = FullControl
     }
 
     [Serializable]

@@ -14,6 +14,7 @@ namespace OPUS.Data.Main
             Tables.Add(new ExternalUserDataTable());
             // The users' group memberships (032 frmLogin.RemoveExpiredUsers reads them with the users).
             Tables.Add(new UserGroupDS.lnkUserUserGroupDataTable());
+            AddUserTables();
         }
 
         public UserDataTable User
@@ -268,6 +269,11 @@ namespace OPUS.Data.Main
                 TableName = "ExternalUser";
                 Columns.Add("ExternalUserID", typeof(int));
                 Columns.Add("Password", typeof(string));
+                // 070's table ExternalUser: the login name, the displayed name, a directory user's SID, an ASP user id (032 frmUser).
+                Columns.Add("Username", typeof(string));
+                Columns.Add("DisplayName", typeof(string));
+                Columns.Add("ADUser_ID", typeof(string));
+                Columns.Add("ASPUser_ID", typeof(Guid));
                 // Read by 032 frmLogin.LoginUser: the smart-card data of a PKI user and the password's expiry date.
                 Columns.Add("PKIData", typeof(string));
                 Columns.Add("PasswordExpires", typeof(DateTime));

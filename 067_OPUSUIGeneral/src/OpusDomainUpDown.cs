@@ -1,0 +1,15 @@
+// Written from its caller (032 frmUserSettings: the expiry months of a strong password), on the pattern of
+// OpusNumericUpDown: the domain up-down of the OPUS screens.
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace OPUS.UI.General {
+	/// <summary>
+	/// Domain up-down of the OPUS screens (a plain DomainUpDown).
+	/// </summary>
+	[ToolboxBitmap(typeof(DomainUpDown))]
+	public class OpusDomainUpDown : DomainUpDown {
+		public OpusDomainUpDown() {
+		}
+	}
+}
