@@ -1,5 +1,5 @@
-// Left out (see OPUS.UI.Main.csproj): EditUsers opens frmUser, which waits for OpusSSN (competing copies, another piece of 032).
-// Moved unchanged out of frmLogin.2.2.cs; nothing in the build calls it (the login's system menu item Manage users).
+// EditUsers, moved unchanged out of frmLogin.2.2.cs while frmUser was out; the login's system menu item Manage users
+// opens it (frmLogin.SystemMenu.Written.cs).
 using System;
 using System.Collections.Generic;
 using System.Collections.Specialized;

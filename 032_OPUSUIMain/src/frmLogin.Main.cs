@@ -213,6 +213,7 @@ namespace OPUS.UI.Main
                 }
 
                 Translate();
+                AddSystemMenuItems();
 
                 OpusGlobal opusGlobal = OpusGlobal.Instance();
                 lblDomain.Visible = opusGlobal.App.UsesActiveDirectory;
