@@ -14,6 +14,15 @@ namespace OPUS.UI.Main
         Business4 = Business3 * 2,
         Login = Business4 * 2,
         BusinessEmployee = Login * 2,
-        EmployeeEPrescription = BusinessEmployee * 2
+        EmployeeEPrescription = BusinessEmployee * 2,
+        // 007's UpgradeSupport (CheckPassword) passes its classic types OPUS_PW_Type under these names: worker (1) is the
+        // employee, company (2) the business, the super passwords 3 (turnover) and 4 (card) the business passwords 3
+        // and 4 (056's Password 3/4 menu items), login (5) the login, company-worker (6) business-or-employee.
+        cPW_Worker = Employee,
+        cPW_Company = Business,
+        cPW_Super_Oms = Business3,
+        cPW_Super_FimaKort = Business4,
+        cPW_Login = Login,
+        cPW_CompanyWorker = BusinessEmployee
     }
 }
