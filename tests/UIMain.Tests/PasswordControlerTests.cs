@@ -43,12 +43,13 @@ namespace UIMain.Tests
                             }
                             return;
                         }
+                        // A warning, or a prompt shown a second time, is closed so the test cannot hang.
                         if (!(form is frmPassword))
                         {
                             shown++;
-                            form.Close();
-                            return;
                         }
+                        form.Close();
+                        return;
                     }
                 };
                 timer.Start();
