@@ -300,7 +300,12 @@ namespace OPUS.Main
         OpusMembershipProvider = 1,
         DomainMembershipProvider = 2,
         OpusProvider = OpusMembershipProvider,
-        AdProvider = DomainMembershipProvider
+        AdProvider = DomainMembershipProvider,
+        // 032's frmUser/frmUserSettings name the providers so: none chosen, the program's own, the domain's.
+        Undefined = None,
+        Opus = OpusMembershipProvider,
+        Domain = DomainMembershipProvider,
+        Active_Directory = DomainMembershipProvider
     }
 
     [Serializable]
@@ -497,7 +502,24 @@ namespace OPUS.Main
         Apply = Modify,
         ChkNewGraphics = Modify,
         // 055's frmScheduler: the right to send SMS/e-mail reminders, an executing right.
-        SendAccess = Execute
+        SendAccess = Execute,
+        // 032's PasswordControler asks these of the change-password dialog: ADD_EDIT (the user's own employee or
+        // business) is AddEdit; ADD_EDIT_OR_REJECT (another's) adds the right to remove (reject) a password, Delete.
+        ADD_EDIT = AddEdit,
+        ADD_EDIT_OR_REJECT = AddEdit | Delete,
+        // 032's ctrlPermissionEntity (a rights row: Read, Create, Modify, Delete, View and Yes boxes) names the first six
+        // rights in capitals; ACCESS is its View box.
+        READ = Read,
+        CREATE = Create,
+        MODIFY = Modify,
+        DELETED = Delete,
+        ACCESS = View,
+        YES = Yes,
+        // 032's frmUser asks ReadOnly (Read) where the chosen user is the user logged in and Locked of its new, delete
+        // and list controls and of saving another user (its "all access"); frmUserSettings asks SaveUser of its
+        // directory box: the rights of a read/full-control entity (UserGroup_R_FC), so full control.
+        Locked = FullControl,
+        SaveUser = FullControl
     }
 
     [Serializable]
