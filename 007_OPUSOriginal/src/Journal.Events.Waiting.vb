@@ -4,7 +4,7 @@ Option Explicit On
 ' in Journal.Gaps.vb/Journal.Forms.vb: InitNyJrLn (frmJrLinje and the forms its comment names), VelgFraBase (PasVelg),
 ' ShowRightClickMenu (Permission.ElderixDoChangeJournal), VisTenner, MotEpikrise_Click/OpenReceivedReferal
 ' (frmMottaHenvisning), the remittance and dialogue members (RemittanceFormModesEnum, DialogueStatusEnum members),
-' modKjOrt's print members (modKjOrt.Forms.vb), the form frm_KjOrtBilder (forms, issue 14) and frm_rptJournal (stands nowhere).
+' modKjOrt's print members (modKjOrt.Forms.vb) and frm_rptJournal (stands nowhere).
 Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
@@ -264,26 +264,43 @@ Partial Public Class Journal
         mAEndreBel_Click(eventSender, eventArgs)
     End Sub
 
-    ' The orthodontic picture (frm_KjOrtBilder).
-    Friend Sub mnuJourBildeSeEndre_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuJourBildeSeEndre.Click
-        frm_KjOrtBilder.DefInstance.ShowDialog()
-    End Sub
-    Friend Sub mnuJourBildeSeEndre_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuJourBildeSeEndre.Popup
-        mnuJourBildeSeEndre_Click(eventSender, eventArgs)
-    End Sub
-
-    Private Sub cmdKjEndreBilde_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdKjEndreBilde.Click
-        frm_KjOrtBilder.DefInstance.ShowDialog()
-    End Sub
-
-    Private Sub kjBilde_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles kjBilde.DoubleClick
-        frm_KjOrtBilder.DefInstance.ShowDialog()
-    End Sub
-
     ' A mouse button released over the grid opens the row menus (ShowRightClickMenu) for the cell under the pointer.
     Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DV.MouseUp
         Dim hit As DataGridView.HitTestInfo = DV.HitTest(e.X, e.Y)
         ShowRightClickMenu(hit.RowIndex, hit.ColumnIndex, e.Button)
+    End Sub
+
+#End Region
+
+#Region "Buttons and menus whose members wait (s6-e)"
+    ' The settlement button (cmdStart 10, shown for OpusLang 0, 1 and 4 in the performed-treatment views) runs
+    ' cmdStart_Action's case 10 (HELFO, FK or Icelandic settlement), as every cmdStart button does.
+    Private Sub _cmdStart_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cmdStart_10.Click
+        cmdStart_Action(sender, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    ' The picture panel beside the grid follows the grid's width (ResizeXrayPanel's slider-only path).
+    Private Sub DV_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles DV.Resize
+        ResizeXrayPanel(True)
+    End Sub
+
+    ' Sign the row (shown for an unsigned row of status U): as SignAllLines signs all of the worker's rows, after the
+    ' same password check, for this row only; then the grid is fetched again.
+    Friend Sub mnuSignJournal_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Click
+        If Not (UpgradeSupport.CheckPassword(UpgradeSupport.OPUS_PW_Type.cPW_Worker, -1, "-1", -1, "-1") = True) Then Exit Sub
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = AdoCon
+        cmd.CommandType = ADODB.CommandTypeEnum.adCmdText
+        cmd.CommandText = "UPDATE Journal SET SignDato = ?, SBID = ? WHERE ID = ? AND SignDato IS NULL AND BID = ?"
+        cmd.Parameters.Append(cmd.CreateParameter("SignDato", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, , Now))
+        cmd.Parameters.Append(cmd.CreateParameter("SBID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , pubWID))
+        cmd.Parameters.Append(cmd.CreateParameter("ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)))
+        cmd.Parameters.Append(cmd.CreateParameter("BID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , pubWID))
+        cmd.Execute()
+        VelgFraBase(True, False)
+    End Sub
+    Friend Sub mnuSignJournal_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Popup
+        mnuSignJournal_Click(eventSender, eventArgs)
     End Sub
 
 #End Region

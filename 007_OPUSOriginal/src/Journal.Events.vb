@@ -329,4 +329,180 @@ Partial Public Class Journal
 
 #End Region
 
+#Region "The row menu's items (s6-e)"
+    ' The row menu of DailyNoticePopup reads 3 and 4 besides the codes above: 4 changes the row's tooth (frmEndreJrTn), 3
+    ' stands empty there. The row menu shows Endre behandling (mEndreBeh) and Endre (mAEndre) besides Tekst (2).
+    Friend Sub mEndreBeh_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEndreBeh.Click
+        GLBLong = 3
+    End Sub
+    Friend Sub mEndreBeh_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEndreBeh.Popup
+        mEndreBeh_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mAEndre_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndre.Click
+        GLBLong = 4
+    End Sub
+    Friend Sub mAEndre_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndre.Popup
+        mAEndre_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The technician order of the row (code 32100, its TSkjema in RefTBID), opened as InitNyJrLn opens a new one and as
+    ' modPrintOuts.PrintTechnicalScheme sets an order's ID.
+    Friend Sub mEndreTeknSeddel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEndreTeknSeddel.Click
+        Dim M As New OPUS.Original.frm_Tekniker
+        If M.FormInitialized Then
+            M.ID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+            M.ShowDialog()
+        Else
+            M.Dispose()
+            Call ErorrMessageMissingOcxComponent("THREED20.OCX")
+        End If
+    End Sub
+    Friend Sub mEndreTeknSeddel_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEndreTeknSeddel.Popup
+        mEndreTeknSeddel_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The refund form of the row (TRefSkjema, found through the row's RefTBID as frmTrygdRef's load finds it).
+    Friend Sub mnuRefSkjema_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRefSkjema.Click
+        Using f As New frmTrygdRef
+            f.RefID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+            f.ShowDialog()
+        End Using
+    End Sub
+    Friend Sub mnuRefSkjema_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRefSkjema.Popup
+        mnuRefSkjema_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The Finnish doctor's certificate of the row: shown in its form (as MainOpus.PrintFDoctorCert shows version 1) or
+    ' printed (as that form's print button prints it).
+    Friend Sub mnuGetDoctorCert_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetDoctorCert.Click
+        Using f As New frmRptFDoctorCert2 With {
+                .ReportId = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value),
+                .JournalRowId = DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)}
+            f.ShowDialog()
+        End Using
+    End Sub
+    Friend Sub mnuGetDoctorCert_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetDoctorCert.Popup
+        mnuGetDoctorCert_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintDoctorCert_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDoctorCert.Click
+        modFinsk.PrintFDoctorCert2(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value), False)
+    End Sub
+    Friend Sub mnuPrintDoctorCert_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDoctorCert.Popup
+        mnuPrintDoctorCert_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The epicrisis of the row printed again, as InitNyJrLn prints a new one: endo (22801) through PrintEndo, the others
+    ' (general 22803, surgery 22806) through PrintEpicrisis2 with the row's code; no specialist is chosen again (0).
+    Friend Sub mHentEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHentEpikrise.Click
+        Dim refTBID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        Dim kode As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value)
+        If kode = 22801 Then
+            modEndo.PrintEndo(refTBID, 0, False)
+        Else
+            PrintEpicrisis2(refTBID, 0, CStr(kode), True)
+        End If
+    End Sub
+    Friend Sub mHentEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHentEpikrise.Popup
+        mHentEpikrise_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuGetSurgeryEpicrisis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetSurgeryEpicrisis.Click
+        PrintEpicrisis2(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value), 0, CStr(22806), True)
+    End Sub
+    Friend Sub mnuGetSurgeryEpicrisis_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetSurgeryEpicrisis.Popup
+        mnuGetSurgeryEpicrisis_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The Sjukra application of the row (its id in RefTBID), opened through OpenApplication as the application menu
+    ' opens a new one (id -1) for the chosen rows.
+    Friend Sub mnuOpenApplication_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenApplication.Click
+        Dim applicationArgs As New BusinessLogic.EventArg.OpenSjukraApplicationEventArgs()
+        applicationArgs.ApplicationId = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        applicationArgs.JournalIds = New List(Of Integer) From {DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)}
+        OpenApplication(eventSender, applicationArgs)
+    End Sub
+    Friend Sub mnuOpenApplication_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenApplication.Popup
+        mnuOpenApplication_Click(eventSender, eventArgs)
+    End Sub
+
+#End Region
+
+#Region "Grid and orthodontic panel (s6-e)"
+    ' A row counts as chosen while its Tag is True (SelectGridRows/DeselectGridRows set the Tags with the grid's
+    ' selection; the row menus and GetSelectedRowsApplication read them), so the Tags follow the selection.
+    Private Sub DV_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DV.SelectionChanged
+        Dim chosen As New HashSet(Of Integer)
+        For Each c As DataGridViewCell In DV.SelectedCells
+            chosen.Add(c.RowIndex)
+        Next
+        For Each r As DataGridViewRow In DV.SelectedRows
+            chosen.Add(r.Index)
+        Next
+        For Each r As DataGridViewRow In DV.Rows
+            r.Tag = chosen.Contains(r.Index)
+        Next
+    End Sub
+
+    ' The expected finishing date (kjoDiverse.AntFerdigDato of the patient's newest row, which the panel shows and keeps
+    ' in oldFerdigDato): a changed date is stored when the field is left, as the box number is.
+    Private Sub kjFerdigDato_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles kjFerdigDato.Leave
+        If kjFerdigDato.Text = oldFerdigDato Then Exit Sub
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = AdoCon
+        cmd.CommandType = ADODB.CommandTypeEnum.adCmdText
+        cmd.CommandText = "SELECT TOP 1 * FROM kjoDiverse WHERE PID = ? ORDER BY Dato DESC"
+        cmd.Parameters.Append(cmd.CreateParameter("PID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , GLBPID))
+        Dim rs As New ADODB.Recordset
+        rs.Open(cmd, , ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        If Not rs.EOF Then
+            rs.Fields("AntFerdigDato").Value = kjFerdigDato.Text
+            rs.Update()
+            oldFerdigDato = kjFerdigDato.Text
+        End If
+        rs.Close()
+    End Sub
+
+#End Region
+
+#Region "Image previews and orthodontic pictures (s6-e)"
+    ' The image viewer (frmDxImageViewer) shows a preview's pictures large: the viewer button all of the upper preview's
+    ' pictures, a double click the one picture clicked (its file name from the preview's Directory, as GetImages reads it).
+    Private Sub ShowInViewer(ByVal preview As ctlDxPreview, ByVal files As ArrayList)
+        Using f As New frmDxImageViewer(preview.Scaling)
+            f.BitmapViewer1.Files = files
+            f.BitmapViewer1.Directory = preview.Directory
+            f.ShowDialog(Me)
+        End Using
+    End Sub
+
+    Private Sub btnViewer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnViewer.Click
+        ShowInViewer(BitmapViewer1, BitmapViewer1.Files)
+    End Sub
+
+    Private Sub BitmapViewer_PictureDoubleClicked(ByVal sender As Object, ByVal e As PictureSelectedEventArgs) Handles BitmapViewer1.PictureDoubleClicked, BitmapViewer2.PictureDoubleClicked
+        Dim preview As ctlDxPreview = If(BitmapViewer2.Contains(TryCast(sender, Control)), BitmapViewer2, BitmapViewer1)
+        ShowInViewer(preview, New ArrayList From {e.FileName})
+    End Sub
+
+    ' The orthodontic pictures (frm_KjOrtBilder): the picture menu's See/Change, the change button and a double click on
+    ' the picture open them.
+    Friend Sub mnuJourBildeSeEndre_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuJourBildeSeEndre.Click
+        frm_KjOrtBilder.DefInstance.ShowDialog()
+    End Sub
+    Friend Sub mnuJourBildeSeEndre_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuJourBildeSeEndre.Popup
+        mnuJourBildeSeEndre_Click(eventSender, eventArgs)
+    End Sub
+
+    Private Sub cmdKjEndreBilde_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdKjEndreBilde.Click
+        frm_KjOrtBilder.DefInstance.ShowDialog()
+    End Sub
+
+    Private Sub kjBilde_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles kjBilde.DoubleClick
+        frm_KjOrtBilder.DefInstance.ShowDialog()
+    End Sub
+
+#End Region
+
 End Class
