@@ -2,8 +2,11 @@ Option Strict Off
 Option Explicit On
 ' frm_Tekniker's event handlers, which are not in the first commit: written from their names and the form's code. A change
 ' to any field of the order marks it changed (IsDirty, which BlankSkjema clears after blanking the fields); New blanks the
-' order, Close closes the form, and Load fetches the teeth marks of the order (HentOpusData). The handlers that fetch, save,
-' print or export an order wait with HentData/LagreData (frm_Tekniker.Gaps.vb) and are not written.
+' order, Close closes the form, and Load fetches the teeth marks of the order (HentOpusData). Save and Find save and fetch
+' the order (LagreData/HentData); the timer (enabled, one second) fetches the order once after the form is shown, as
+' frm_TraumeU's timer starts its form; closing a changed order asks whether to save it first (IsDirty, as the field
+' handlers set it; the question of Reseptutskrift's OkToLeave). Print, the text buttons and the two small pickers below
+' (s6-e).
 Partial Friend Class frm_Tekniker
 
     Private Sub frm_Tekniker_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -108,5 +111,120 @@ Partial Friend Class frm_Tekniker
         txtPKlokke.SelectionStart = 0
         txtPKlokke.SelectionLength = Len(txtPKlokke.Text)
     End Sub
+
+    Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
+        LagreData()
+    End Sub
+
+    Private Sub cmdFinn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFinn.Click
+        HentData()
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
+        If Timer1.Enabled Then
+            Timer1.Enabled = False
+            HentData()
+        End If
+    End Sub
+
+    Private Sub frm_Tekniker_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        If IsDirty Then
+            Select Case OPUS.UI.General.UserMessage.ShowWarningQuestionCancel(Me, LoadResString(5416))
+                Case System.Windows.Forms.DialogResult.Yes
+                    LagreData()
+                Case System.Windows.Forms.DialogResult.Cancel
+                    eventArgs.Cancel = True
+            End Select
+        End If
+    End Sub
+
+    ' Print: the technician slip (rpt_TSkjema) of the order, as modPrintOuts.PrintTechnicalScheme sets an order's ID and
+    ' presses this button.
+    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
+        If ID <= 0 Then Exit Sub
+        Dim rpt As New rpt_TSkjema
+        rpt.TSkjemaID = ID
+        PrintUI.PrintReport(rpt, Me.Text, PrintType.Report)
+    End Sub
+
+    ' The text buttons above the four text fields (0 work, 2 colour, 3 attachments, 1 comment) add the standard texts
+    ' chosen under the order's text codes (MainOpus.oKodeTeknSeddel*; frm_KjOrtTekster returns them in strTekniker), as
+    ' HenvNy's text button adds its texts to its field.
+    Private Sub cmdTekster_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTekster.Click
+        Dim field As System.Windows.Forms.TextBox
+        Dim frmTekst As New frm_KjOrtTekster
+        Select Case cmdTekster.GetIndex(eventSender)
+            Case 0
+                field = txtArbeid
+                frmTekst.Kode = oKodeTeknSeddelArbeid
+            Case 1
+                field = txtKommentar
+                frmTekst.Kode = oKodeTeknSeddelKommentar
+            Case 2
+                field = txtFarge
+                frmTekst.Kode = oKodeTeknSeddelFarge
+            Case Else
+                field = txtVedlegg
+                frmTekst.Kode = oKodeTeknSeddelVedlegg
+        End Select
+        strTekniker = ""
+        frmTekst.ShowDialog()
+        If Len(strTekniker) > 0 Then
+            If field.Text = "" Then field.Text = strTekniker Else field.Text = field.Text & vbNewLine & strTekniker
+            strTekniker = ""
+        End If
+    End Sub
+
+    ' The two small pickers (four squares each) mark the order's TannMerk: a click turns a square's mark on or off.
+    Private Sub Tann1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Tann1.Click
+        Dim i As Short = Tann1.GetIndex(eventSender)
+        Tann1Valgt(i) = Not Tann1Valgt(i)
+        VisTannMerk()
+        IsDirty = True
+    End Sub
+
+    Private Sub Tann2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Tann2.Click
+        Dim i As Short = Tann2.GetIndex(eventSender)
+        Tann2Valgt(i) = Not Tann2Valgt(i)
+        VisTannMerk()
+        IsDirty = True
+    End Sub
+
+#Region "What HentData and LagreData call (s6-e)"
+    ' TannMerk holds eight 0/1 characters ("00000000" when nothing is marked, mod_Tekniker's default): Tann1's four squares,
+    ' then Tann2's four (Tann1Valgt, Tann2Valgt).
+    Private Sub HentTannMerk(ByVal merk As Object)
+        Dim s As String = BStr(merk).PadRight(8, "0"c)
+        For i As Short = 0 To 3
+            Tann1Valgt(i) = (Mid(s, i + 1, 1) = "1")
+            Tann2Valgt(i) = (Mid(s, i + 5, 1) = "1")
+        Next
+        VisTannMerk()
+    End Sub
+
+    Private Function LagreTannMerk() As String
+        Dim s As String = ""
+        For i As Short = 0 To 3
+            s = s & IIf(Tann1Valgt(i), "1", "0")
+        Next
+        For i As Short = 0 To 3
+            s = s & IIf(Tann2Valgt(i), "1", "0")
+        Next
+        Return s
+    End Function
+
+    ' A marked square is shaded, as the journal's checked filter boxes are.
+    Private Sub VisTannMerk()
+        For i As Short = 0 To 3
+            Tann1(i).BackColor = IIf(Tann1Valgt(i), System.Drawing.SystemColors.ControlDark, System.Drawing.Color.Transparent)
+            Tann2(i).BackColor = IIf(Tann2Valgt(i), System.Drawing.SystemColors.ControlDark, System.Drawing.Color.Transparent)
+        Next
+    End Sub
+
+    ' A date field without a date: the picker's box is unticked, which LagreData reads as no date (Null).
+    Private Sub ClearDateTimePicker(ByVal picker As OPUS.UI.General.OpusDateTimePicker)
+        picker.Checked = False
+    End Sub
+#End Region
 
 End Class

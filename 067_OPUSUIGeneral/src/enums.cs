@@ -60,7 +60,9 @@ namespace OPUS.UI.General
 		NotSet = General, STRING_TYPE = General, Check = General, All = General, ftCharacter = General, NamedList = General,
 		NumericExLeadingZero = General,
 		// frmRptFDoctorCert2's designer; likewise General.
-		LongString = General
+		LongString = General,
+		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
+		Control = General
 	}
 
 	/// <summary>

@@ -58,6 +58,10 @@ namespace OPUS.Main
         // CustomerSSN, PasFDato, PasFTel).
         FullPatNum = TeknikerCustomerSSN,
         BirthDateReplacePatNo = TeknikerPasFDato,
-        PatPhoneDsk = TeknikerPasFTel
+        PatPhoneDsk = TeknikerPasFTel,
+        // new (s6-e): 007's frm_Tekniker.HentData reads the same two settings under its own names: _1 the full personal
+        // number, _2 the birth date (or the full number where OpusLang 1-4 writes it so).
+        iVis_Fullt_Fodselnummer_1 = TeknikerCustomerSSN,
+        iVis_Fullt_Fodselnummer_2 = TeknikerPasFDato
     }
 }
