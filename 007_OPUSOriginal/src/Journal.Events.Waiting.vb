@@ -284,6 +284,15 @@ Partial Public Class Journal
         ResizeXrayPanel(True)
     End Sub
 
+    ' Change the referring dentist (mStatus): a journal line of code oKodeChangedReferencingDentist (22151), as the menu's
+    ' other choices add theirs through InitNyJrLn.
+    Friend Sub mChangeRefDentist_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeRefDentist.Click
+        InitNyJrLn(oKodeChangedReferencingDentist, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mChangeRefDentist_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeRefDentist.Popup
+        mChangeRefDentist_Click(eventSender, eventArgs)
+    End Sub
+
     ' Sign the row (shown for an unsigned row of status U): as SignAllLines signs all of the worker's rows, after the
     ' same password check, for this row only; then the grid is fetched again.
     Friend Sub mnuSignJournal_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Click

@@ -346,6 +346,14 @@ Partial Public Class Journal
         mAEndre_Click(eventSender, eventArgs)
     End Sub
 
+    ' Change the treatment date: code 4, which ShowRightClickMenu reads as EndreBehDato (as mnuChangeBehDato sets it).
+    Friend Sub mChangeTreatmentDate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeTreatmentDate.Click
+        GLBLong = 4
+    End Sub
+    Friend Sub mChangeTreatmentDate_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeTreatmentDate.Popup
+        mChangeTreatmentDate_Click(eventSender, eventArgs)
+    End Sub
+
     ' The technician order of the row (code 32100, its TSkjema in RefTBID), opened as InitNyJrLn opens a new one and as
     ' modPrintOuts.PrintTechnicalScheme sets an order's ID.
     Friend Sub mEndreTeknSeddel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEndreTeknSeddel.Click

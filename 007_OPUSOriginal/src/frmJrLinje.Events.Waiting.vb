@@ -60,4 +60,10 @@ Partial Public Class frmJrLinje
         SettPriser()
     End Sub
 
+    ' The Swedish hourly rate: the fee is worked out again from the minutes and the chosen rate (SettDeb; s6-e).
+    Private Sub cboTimeDeb_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboTimeDeb.SelectedIndexChanged
+        If bFormLoaded = False Then Exit Sub
+        SettDeb()
+    End Sub
+
 End Class

@@ -24,4 +24,13 @@ Partial Public Class frmJrLinje
         CType(Me.cboAntall, System.Windows.Forms.ComboBox).SelectionStart = Len(CType(Me.cboAntall, System.Windows.Forms.ComboBox).Text)
         CType(Me.cboAntall, System.Windows.Forms.ComboBox).SelectionLength = 0
     End Sub
+
+    ' The Finnish hygienist's opening hours (evening/night double the hygienist refund) price the line again from its
+    ' amount, as a new prescription date does (cboPrescrDate_ValueChanged; s6-e).
+    Private Sub cboOpeningHours_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboOpeningHours.SelectedIndexChanged
+        If IsNumeric(tBel.Text) Then
+            Dim dBel As Double = CDbl(tBel.Text)
+            SettFiPriser(dBel)
+        End If
+    End Sub
 End Class

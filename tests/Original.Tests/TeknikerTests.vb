@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports OPUS.Original
 Imports Xunit
 
@@ -28,6 +29,24 @@ Public Class TeknikerFormTests
             Dim d As String = f.dFormat(New Date(2024, 3, 5))
             Assert.DoesNotContain("/", d)
             Assert.Contains("2024", d)
+        End Using
+    End Sub
+
+    ' A click on one of the small pickers' squares marks the order's TannMerk (Tann1's four, then Tann2's four, saved
+    ' as 0/1 characters); a second click takes the mark off, and a fetched TannMerk sets the marks again.
+    <Fact>
+    Public Sub PickerClicksMarkTheOrdersTannMerk()
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Using f As New frm_Tekniker()
+            Dim click As MethodInfo = GetType(frm_Tekniker).GetMethod("Tann1_Click", flags)
+            Dim lagre As MethodInfo = GetType(frm_Tekniker).GetMethod("LagreTannMerk", flags)
+            click.Invoke(f, New Object() {f._Tann1_2, EventArgs.Empty})
+            Assert.Equal("00100000", lagre.Invoke(f, Nothing))
+            Assert.True(f.IsDirty)
+            click.Invoke(f, New Object() {f._Tann1_2, EventArgs.Empty})
+            Assert.Equal("00000000", lagre.Invoke(f, Nothing))
+            GetType(frm_Tekniker).GetMethod("HentTannMerk", flags).Invoke(f, New Object() {"0100001"})
+            Assert.Equal("01000010", lagre.Invoke(f, Nothing))
         End Using
     End Sub
 
