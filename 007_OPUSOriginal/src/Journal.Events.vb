@@ -494,6 +494,11 @@ Partial Public Class Journal
         ShowInViewer(preview, New ArrayList From {e.FileName})
     End Sub
 
+    ' A picture clicked in a preview is the current picture (currentImage, which the zoom menu hands the image programs).
+    Private Sub BitmapViewer_PictureSelected(ByVal sender As Object, ByVal e As PictureSelectedEventArgs) Handles BitmapViewer1.PictureSelected, BitmapViewer2.PictureSelected
+        currentImage = e.FileName
+    End Sub
+
     ' The orthodontic pictures (frm_KjOrtBilder): the picture menu's See/Change, the change button and a double click on
     ' the picture open them.
     Friend Sub mnuJourBildeSeEndre_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuJourBildeSeEndre.Click

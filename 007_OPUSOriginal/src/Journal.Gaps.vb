@@ -8464,15 +8464,6 @@ Partial Public Class Journal
         If currentTab > 0 Then btnViewer_Click(sender, e, True, 1, False)
     End Sub
 
-    ' From JournalProcedures.vb; waits for: 'btnClear_Click' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuHide_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuHide.Click
-        Try
-            btnClear_Click(sender, e)
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
-    End Sub
-
     ' From JournalProcedures.vb; waits for: 'btnViewer_Click' is not declared. It may be inaccessible due to its protection level.
     Private Sub mnuShow_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuShow.Click
         Try

@@ -370,5 +370,12 @@ Partial Public Class Journal
         GLBLong = 151
     End Sub
 
+    Private Sub mnuHide_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuHide.Click
+        Try
+            btnClear_Click(sender, e)
+        Catch ex As Exception
+            HandleError(ex)
+        End Try
+    End Sub
 
 End Class

@@ -28,7 +28,7 @@ Public Class frmDxImageViewer
 
 #Region " Methods "
 
-    Private Sub BitmapViewer1_PictureSelected(ByVal sender As Object, ByVal e As OPUS.Original.PictureSelectedEventArgs)
+    Private Sub BitmapViewer1_PictureSelected(ByVal sender As Object, ByVal e As OPUS.Original.PictureSelectedEventArgs) Handles BitmapViewer1.PictureSelected
 
         UserMessage.ShowInformation("You chose " & e.FileName)
     End Sub
