@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 ' Left out: Journal's handlers written for the shared EVENTS list (issue 14) that wait, like the members they call,
 ' in Journal.Gaps.vb/Journal.Forms.vb: InitNyJrLn (frmJrLinje and the forms its comment names), VelgFraBase (PasVelg),
-' ShowRightClickMenu (Permission.ElderixDoChangeJournal), VisTenner, MotEpikrise_Click/OpenReceivedReferal
+' ShowRightClickMenu (Permission.ElderixDoChangeJournal), cmdStart_Action, ResizeXrayPanel, UpgradeSupport.CheckPassword, VisTenner, MotEpikrise_Click/OpenReceivedReferal
 ' (frmMottaHenvisning), the remittance and dialogue members (RemittanceFormModesEnum, DialogueStatusEnum members),
 ' modKjOrt's print members (modKjOrt.Forms.vb) and frm_rptJournal (stands nowhere).
 Imports OPUS.Global
@@ -291,6 +291,25 @@ Partial Public Class Journal
     End Sub
     Friend Sub mChangeRefDentist_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeRefDentist.Popup
         mChangeRefDentist_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The orthodontic referral of the performed-treatment print menu: a line of code 29392 (the orthodontic referral code
+    ' JOURNAL1 groups with 22100 and 22150; HenvNy's orthodontic texts), as mHenvisning adds 22100.
+    Friend Sub mHenvisningOrto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisningOrto.Click
+        InitNyJrLn(29392, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+    Friend Sub mHenvisningOrto_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisningOrto.Popup
+        mHenvisningOrto_Click(eventSender, eventArgs)
+    End Sub
+
+    ' All the lists above it in the orthodontic list menu: material, treatment and X-ray list (0: all rows).
+    Friend Sub mnuPrintAllAboveList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAllAboveList.Click
+        modKjOrt.PrintMatrListe(0)
+        modKjOrt.PrintTreatmList(0)
+        modKjOrt.PrintXRayList(0)
+    End Sub
+    Friend Sub mnuPrintAllAboveList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAllAboveList.Popup
+        mnuPrintAllAboveList_Click(eventSender, eventArgs)
     End Sub
 
     ' Sign the row (shown for an unsigned row of status U): as SignAllLines signs all of the worker's rows, after the

@@ -346,9 +346,10 @@ Partial Public Class Journal
         mAEndre_Click(eventSender, eventArgs)
     End Sub
 
-    ' Change the treatment date: code 4, which ShowRightClickMenu reads as EndreBehDato (as mnuChangeBehDato sets it).
+    ' Change the treatment date: an item of the row menu mJrGrid, as mAEndreBehTid is, so the same code 24, which
+    ' DailyNoticePopup reads as changing the row's treatment date/time (frmJrBehTid).
     Friend Sub mChangeTreatmentDate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeTreatmentDate.Click
-        GLBLong = 4
+        GLBLong = 24
     End Sub
     Friend Sub mChangeTreatmentDate_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeTreatmentDate.Popup
         mChangeTreatmentDate_Click(eventSender, eventArgs)

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: frmJrLinje's handlers written for the shared EVENTS list (issue 14) that wait, like the members they call,
-' in frmJrLinje.Waiting.vb (LoadForm, SettNoPriser) or for members that stand nowhere (SettPriser, VelgNoTrRef,
+' in frmJrLinje.Waiting.vb (LoadForm, SettNoPriser, SettDeb) or for members that stand nowhere (SettPriser, VelgNoTrRef,
 ' HentNoTrRef): the load as FKassen's loads its form (LoadForm); the Norwegian price conditions as the same controls of
 ' frmNoEndreRefusjon (a copy of this editor) price the line again (SettNoPriser from the amount and the reference rate);
 ' the Swedish conditions price the line again once the form is loaded, as chkTilleggSpesialistIs does (SettPriser).
