@@ -39,6 +39,12 @@ Partial Public Class Journal
         VelgFraBase(True, False)
     End Sub
 
+    ' Search (shown beside the two dates for actors that are not patients): the grid is fetched again for the dates,
+    ' which VelgFraBase reads (cboDato1/cboDato2, the end date taken a day forward).
+    Private Sub cmdSearch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSearch.Click
+        VelgFraBase(True, False)
+    End Sub
+
 #End Region
 
 #Region "New journal lines"
