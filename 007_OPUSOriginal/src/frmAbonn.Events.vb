@@ -7,7 +7,7 @@ Option Explicit On
 ' end). Its journal rows carry its AbID in Journal.AID. IniForm and FillAbGrid are the members Service's subscription
 ' screen calls. The search tab (0) lists the subscriptions the conditions of Frame1 pick, for the whole clinic, the
 ' firm (pubCID) or the provider (pubWID); the patient tab (1) shows one subscription with its patient, period, amount,
-' worker and journal rows. The print buttons wait in frmAbonn.Events.Waiting.vb with modAReports.PrintAb.
+' worker and journal rows.
 Imports ADODB
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Friend Class frmAbonn
@@ -263,6 +263,14 @@ Partial Friend Class frmAbonn
         If PasRs IsNot Nothing AndAlso PasRs.State <> ObjectStateEnum.adStateClosed Then PasRs.Close()
         AbRs = Nothing
         PasRs = Nothing
+    End Sub
+
+    ' Print (s6-e): the button on the search tab prints the agreement of the chosen row, the one on the patient tab the
+    ' agreement shown there (modAReports.PrintAb).
+    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
+        Dim id As Integer
+        If cmdPrint.GetIndex(eventSender) = 0 Then id = SelectedAbID() Else id = lAbIDTab
+        If id > 0 Then modAReports.PrintAb(id)
     End Sub
 
 End Class

@@ -193,6 +193,8 @@ namespace OPUS.UI.General
         Export_CurrentView,
         // 007's modFinsk.PrintFDoctorCert2 (the Finnish doctor's certificate) prints with this type; new.
         Journal,
+        // 007's modAReports.PrintAb (a subscription agreement) prints with this type; new (s6-e), the value after Journal.
+        Abonnement,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
         // 007's modFaktura prints the Finnish gathered invoice (rptFSamling, "kassasamling") with it: the GatheredInvoice type.
