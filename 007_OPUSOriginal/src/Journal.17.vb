@@ -154,5 +154,13 @@ Partial Public Class Journal
         End Select
     End Sub
 
+    Private Sub mnuVisKjOrtBehAvtale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVisKjOrtBehAvtale.Click
+        ' The agreement is printed for the RefTBID of the current journal row, without split
+        ' periods.
+        Dim lngRefTBID As Long = objJr.rs.Fields("RefTBID").Value
+        Dim blnSplittedPeriods As Boolean = False
+
+        PrintBehAvtale(lngRefTBID, blnSplittedPeriods, "", "", True, False)
+    End Sub
 
 End Class

@@ -4,7 +4,7 @@ Option Explicit On
 ' in Journal.Gaps.vb/Journal.Forms.vb: InitNyJrLn (frmJrLinje and the forms its comment names), VelgFraBase (PasVelg),
 ' ShowRightClickMenu (Permission.ElderixDoChangeJournal), cmdStart_Action, ResizeXrayPanel, UpgradeSupport.CheckPassword, VisTenner, MotEpikrise_Click/OpenReceivedReferal
 ' (frmMottaHenvisning), the remittance and dialogue members (RemittanceFormModesEnum, DialogueStatusEnum members),
-' modKjOrt's print members (modKjOrt.Forms.vb) and frm_rptJournal (stands nowhere).
+' and frm_rptJournal (stands nowhere).
 Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
@@ -221,36 +221,6 @@ Partial Public Class Journal
         PrintElectronicDialogue()
     End Sub
 
-    ' The treatment agreement of the row, as mnuVisKjOrtBehAvtale shows it.
-    Friend Sub mnuHentKjOrtBehAvtale_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehAvtale.Click
-        PrintBehAvtale(objJr.rs.Fields("RefTBID").Value, False, "", "", True, False)
-    End Sub
-    Friend Sub mnuHentKjOrtBehAvtale_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehAvtale.Popup
-        mnuHentKjOrtBehAvtale_Click(eventSender, eventArgs)
-    End Sub
-
-    ' The orthodontic lists (modKjOrt): 0 lists all rows.
-    Friend Sub mnuPrintMaterialList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintMaterialList.Click
-        modKjOrt.PrintMatrListe(0)
-    End Sub
-    Friend Sub mnuPrintMaterialList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintMaterialList.Popup
-        mnuPrintMaterialList_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mnuPrintTreatmList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintTreatmList.Click
-        modKjOrt.PrintTreatmList(0)
-    End Sub
-    Friend Sub mnuPrintTreatmList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintTreatmList.Popup
-        mnuPrintTreatmList_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mnuPrintXrayList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintXrayList.Click
-        modKjOrt.PrintXRayList(0)
-    End Sub
-    Friend Sub mnuPrintXrayList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintXrayList.Popup
-        mnuPrintXrayList_Click(eventSender, eventArgs)
-    End Sub
-
     ' The journal printout dialog, as the planned print's patient list opens it.
     Friend Sub JournalM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Click
         Dim frmJrn As New frm_rptJournal
@@ -306,16 +276,6 @@ Partial Public Class Journal
     End Sub
     Friend Sub mHenvisningOrto_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisningOrto.Popup
         mHenvisningOrto_Click(eventSender, eventArgs)
-    End Sub
-
-    ' All the lists above it in the orthodontic list menu: material, treatment and X-ray list (0: all rows).
-    Friend Sub mnuPrintAllAboveList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAllAboveList.Click
-        modKjOrt.PrintMatrListe(0)
-        modKjOrt.PrintTreatmList(0)
-        modKjOrt.PrintXRayList(0)
-    End Sub
-    Friend Sub mnuPrintAllAboveList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAllAboveList.Popup
-        mnuPrintAllAboveList_Click(eventSender, eventArgs)
     End Sub
 
     ' Sign the row (shown for an unsigned row of status U): as SignAllLines signs all of the worker's rows, after the

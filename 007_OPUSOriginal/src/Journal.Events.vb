@@ -519,4 +519,46 @@ Partial Public Class Journal
 
 #End Region
 
+#Region "Orthodontic agreement and lists (s6-e: modKjOrt's prints stand again)"
+    ' The treatment agreement of the row, as mnuVisKjOrtBehAvtale shows it.
+    Friend Sub mnuHentKjOrtBehAvtale_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehAvtale.Click
+        PrintBehAvtale(objJr.rs.Fields("RefTBID").Value, False, "", "", True, False)
+    End Sub
+    Friend Sub mnuHentKjOrtBehAvtale_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehAvtale.Popup
+        mnuHentKjOrtBehAvtale_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The orthodontic lists (modKjOrt): 0 lists all rows.
+    Friend Sub mnuPrintMaterialList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintMaterialList.Click
+        modKjOrt.PrintMatrListe(0)
+    End Sub
+    Friend Sub mnuPrintMaterialList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintMaterialList.Popup
+        mnuPrintMaterialList_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintTreatmList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintTreatmList.Click
+        modKjOrt.PrintTreatmList(0)
+    End Sub
+    Friend Sub mnuPrintTreatmList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintTreatmList.Popup
+        mnuPrintTreatmList_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintXrayList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintXrayList.Click
+        modKjOrt.PrintXRayList(0)
+    End Sub
+    Friend Sub mnuPrintXrayList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintXrayList.Popup
+        mnuPrintXrayList_Click(eventSender, eventArgs)
+    End Sub
+
+    ' All the lists above it in the orthodontic list menu: material, treatment and X-ray list (0: all rows).
+    Friend Sub mnuPrintAllAboveList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAllAboveList.Click
+        modKjOrt.PrintMatrListe(0)
+        modKjOrt.PrintTreatmList(0)
+        modKjOrt.PrintXRayList(0)
+    End Sub
+    Friend Sub mnuPrintAllAboveList_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAllAboveList.Popup
+        mnuPrintAllAboveList_Click(eventSender, eventArgs)
+    End Sub
+#End Region
+
 End Class

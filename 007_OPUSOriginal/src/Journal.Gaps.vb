@@ -3196,16 +3196,6 @@ Partial Public Class Journal
         ToolStripButton1To4_Clicked(PlannedButton, Nothing)
     End Sub
 
-    ' From Journal.17.vb; waits for: 'PrintBehAvtale' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuVisKjOrtBehAvtale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVisKjOrtBehAvtale.Click
-        ' The agreement is printed for the RefTBID of the current journal row, without split
-        ' periods.
-        Dim lngRefTBID As Long = objJr.rs.Fields("RefTBID").Value
-        Dim blnSplittedPeriods As Boolean = False
-
-        PrintBehAvtale(lngRefTBID, blnSplittedPeriods, "", "", True, False)
-    End Sub
-
     ' From Journal.17.vb; waits for: Type 'SnomedCTStat' is not defined.
     Private Function CreateTeeth() As Boolean
         Dim ST As SnomedCTStat
