@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of frmTrygdRef.frm.vb; they wait for what stands nowhere (HentTrygd, FinnTKPID, NestePB_Click, ActorType.PatientPatientAndSupplier, the frm_VelgDiagnose window) and for left-out module code (POST.FinnPoststed/KommNavnAvKommnr/KommNavnAvPostnr in Post.Forms.vb).
+' Left out: members moved unchanged out of frmTrygdRef.frm.vb; they wait for what stands nowhere (HentTrygd, FinnTKPID, ActorType.PatientPatientAndSupplier) and for left-out module code (POST.FinnPoststed/KommNavnAvKommnr/KommNavnAvPostnr in Post.Forms.vb).
 Option Strict Off
 Option Explicit On
 Imports OPUS.UI.General
@@ -38,26 +38,6 @@ Partial Class frmTrygdRef
 			HentTK(GLBLong)
 		End If
 		GLBLong = Svar
-	End Sub
-
-	Private Sub cmdGetICD10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGetICD10.Click
-		' The diagnosis dialog returns its choice through GLBString and GLBString2, so both are
-		' cleared before and after it to keep an old value from being read as a new choice.
-		GLBString = ""
-		GLBString2 = ""
-		Dim frmDiagnoseA As New frm_VelgDiagnose
-		
-		frmDiagnoseA.ShowDialog()
-		
-		' Both the diagnosis text and the ICD10 code must come back, or the fields are left as
-		' they were.
-		If GLBString <> "" And GLBString2 <> "" Then
-			txtDiagnose.Text = GLBString
-			txtICD10.Text = GLBString2
-		End If
-		
-		GLBString = ""
-		GLBString2 = ""
 	End Sub
 
 	Private Sub frmTrygdRef_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

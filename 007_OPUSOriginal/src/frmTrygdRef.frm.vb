@@ -113,4 +113,25 @@ Partial Friend Class frmTrygdRef
 		RS.Close()
 		RS = Nothing
 	End Sub
+
+	Private Sub cmdGetICD10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGetICD10.Click
+		' The diagnosis dialog returns its choice through GLBString and GLBString2, so both are
+		' cleared before and after it to keep an old value from being read as a new choice.
+		GLBString = ""
+		GLBString2 = ""
+		Dim frmDiagnoseA As New frm_VelgDiagnose
+		
+		frmDiagnoseA.ShowDialog()
+		
+		' Both the diagnosis text and the ICD10 code must come back, or the fields are left as
+		' they were.
+		If GLBString <> "" And GLBString2 <> "" Then
+			txtDiagnose.Text = GLBString
+			txtICD10.Text = GLBString2
+		End If
+		
+		GLBString = ""
+		GLBString2 = ""
+	End Sub
+
 End Class
