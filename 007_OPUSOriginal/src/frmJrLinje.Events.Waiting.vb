@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: frmJrLinje's handlers written for the shared EVENTS list (issue 14) that wait, like the members they call,
-' in frmJrLinje.Waiting.vb (LoadForm, SettNoPriser) or for members that stand nowhere (SettPriser, VelgNoTrRef,
+' in frmJrLinje.Waiting.vb (LoadForm, SettNoPriser, SettDeb) or for members that stand nowhere (SettPriser, VelgNoTrRef,
 ' HentNoTrRef): the load as FKassen's loads its form (LoadForm); the Norwegian price conditions as the same controls of
 ' frmNoEndreRefusjon (a copy of this editor) price the line again (SettNoPriser from the amount and the reference rate);
 ' the Swedish conditions price the line again once the form is loaded, as chkTilleggSpesialistIs does (SettPriser).
@@ -58,6 +58,12 @@ Partial Public Class frmJrLinje
     Private Sub SvPrisVilkaar_Changed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chk65.CheckStateChanged, chkAb.CheckStateChanged, chkBarn.CheckStateChanged, chkFK100.CheckStateChanged, chkPar9.CheckStateChanged, chkPasient100.CheckStateChanged, chkTVR99.CheckStateChanged, chk99.CheckStateChanged
         If bFormLoaded = False Then Exit Sub
         SettPriser()
+    End Sub
+
+    ' The Swedish hourly rate: the fee is worked out again from the minutes and the chosen rate (SettDeb; s6-e).
+    Private Sub cboTimeDeb_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboTimeDeb.SelectedIndexChanged
+        If bFormLoaded = False Then Exit Sub
+        SettDeb()
     End Sub
 
 End Class

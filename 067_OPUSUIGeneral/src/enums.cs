@@ -60,7 +60,9 @@ namespace OPUS.UI.General
 		NotSet = General, STRING_TYPE = General, Check = General, All = General, ftCharacter = General, NamedList = General,
 		NumericExLeadingZero = General,
 		// frmRptFDoctorCert2's designer; likewise General.
-		LongString = General
+		LongString = General,
+		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
+		Control = General
 	}
 
 	/// <summary>
@@ -195,6 +197,8 @@ namespace OPUS.UI.General
         ThermalPrint,
         // 018's frmPaymentSpecification prints the payment specification (rptPaymentSpecification) with it; new.
         NoETK,
+        // 007's modAReports.PrintAb (a subscription agreement) prints with this type; new.
+        Abonnement,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
         // 007's modFaktura prints the Finnish gathered invoice (rptFSamling, "kassasamling") with it: the GatheredInvoice type.
