@@ -36,15 +36,6 @@ ErrorHandler:
         End Try
     End Sub
 
-    Function GetPrintoutLabelsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPrintoutLabelsForm
-        Try
-            Return New frm_RptJourLabel
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     ''' <summary>
     ''' Counterpart of GetChildDentalCareForm. IniForm and the active subscription grid are loaded
     ''' only when the tag held "1".
@@ -265,13 +256,6 @@ ErrorHandler:
 
 
 
-    ''' <summary>
-    ''' There is no Try here, so a constructor failure reaches the caller instead of VisErr.
-    ''' </summary>
-    Function GetDentalRecordStatForm(Optional ByVal isStartedFromElderix As Boolean = False) As Form Implements BusinessLogic.Interfaces.IClassicService.GetDentalRecordStatForm
-        Return New frm_JournalStat With {.IsStartedFromElderix = isStartedFromElderix}
-    End Function
-
     Function GetCfgTrRefForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgTrRefForm
         Try
             Return New frmDefTrygd
@@ -293,15 +277,6 @@ ErrorHandler:
     Function GetCfgAccLinkForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgAccLinkForm
         Try
             Return New frmCfgAccLink
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetCfgGeneralForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgGeneralForm
-        Try
-            Return New frmArbStasjon
         Catch ex As System.Exception
             VisErr(ex)
             Return Nothing

@@ -185,4 +185,28 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+    Function GetPrintoutLabelsForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetPrintoutLabelsForm
+        Try
+            Return New frm_RptJourLabel
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' There is no Try here, so a constructor failure reaches the caller instead of VisErr.
+    ''' </summary>
+    Function GetDentalRecordStatForm(Optional ByVal isStartedFromElderix As Boolean = False) As Form Implements BusinessLogic.Interfaces.IClassicService.GetDentalRecordStatForm
+        Return New frm_JournalStat With {.IsStartedFromElderix = isStartedFromElderix}
+    End Function
+
+    Function GetCfgGeneralForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgGeneralForm
+        Try
+            Return New frmArbStasjon
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

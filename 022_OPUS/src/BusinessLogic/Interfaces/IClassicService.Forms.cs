@@ -22,14 +22,12 @@ namespace OPUS.BusinessLogic.Interfaces
         double GetDentalCompensationSumTVR2008(double ingKarens, double karens);
         void CheckToothHelathInfoByPatientID(int PID, System.DateTime Dato1, System.DateTime Dato2, object FDato, ref int ParST, ref int ParDT, ref int ParMT, ref int ParFT, ref int ParAPROX, ref int ParAPROXD1D2, ref int ParDECFL, ref int ParDECT, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD0, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD1, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD2, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD3, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD4, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD5, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD6, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParIMPLANTATER, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParSS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParDS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParMS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParFS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD_APROX, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParF_APROX, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue((short)0)] ref short GrenseMT, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParFissur67T, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParErosjonPermT);
         void OpenPeriodontal(bool deleted);
-        System.Windows.Forms.Form GetCfgGeneralForm();
         System.Windows.Forms.Form GetCfgAccLinkForm();
         System.Windows.Forms.Form GetCfgDigitalNorradorForm();
         void OpenImagingSoftware(int handle, bool v8Hybrid, int idx);
         void ChangePatientImagingSoftware(int handle, bool v8Hybrid, int idx);
         void CloseImagingSoftware(int handle, bool v8Hybrid, int idx);
         System.Windows.Forms.Form GetCfgTrRefForm();
-        System.Windows.Forms.Form GetDentalRecordStatForm(bool isStartedFromElderix = false);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         bool OKToOpenBalance(short loadType);
@@ -52,7 +50,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
         System.Windows.Forms.Form GetSESubscriptionForm();
-        System.Windows.Forms.Form GetPrintoutLabelsForm();
         void ExportDG();
         void OpenAuditAdminDB();
         void OpenQueryAdminDB();

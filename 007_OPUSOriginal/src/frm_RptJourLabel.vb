@@ -1,0 +1,9 @@
+' frm_RptJourLabel stands nowhere: written in plainest form from its callers: the printout-labels window that Service.GetPrintoutLabelsForm opens; its callers use nothing but New (its report rptJourLabel waits for FinnTKNavn).
+Public Class frm_RptJourLabel
+    Inherits OPUS.UI.General.frmBase
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+End Class
