@@ -11,20 +11,6 @@ ErrorHandler:
     End Function
 
     ''' <summary>
-    ''' startMode is set before the form is returned, so it is in place when the caller shows the
-    ''' form.
-    ''' </summary>
-    Function OpenAnnouncement(ByVal startMode As Integer) As Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenAnnouncement
-        On Error GoTo ErrorHandler
-        Dim frmAnnouncement As New frmAnnouncement
-        frmAnnouncement.startMode = startMode
-        Return frmAnnouncement
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Function
-
-    ''' <summary>
     ''' Prints rptTilbud built from ds with the PRINTTYPE_DRABEVIK print type. Failures are shown, not
     ''' thrown.
     ''' </summary>

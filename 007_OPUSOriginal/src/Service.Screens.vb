@@ -209,4 +209,17 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+    ''' <summary>
+    ''' startMode is set before the form is returned, so it is in place when the caller shows the
+    ''' form.
+    ''' </summary>
+    Function OpenAnnouncement(ByVal startMode As Integer) As Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenAnnouncement
+        On Error GoTo ErrorHandler
+        Dim frmAnnouncement As New frmAnnouncement
+        frmAnnouncement.startMode = startMode
+        Return frmAnnouncement
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+    End Function
 End Class

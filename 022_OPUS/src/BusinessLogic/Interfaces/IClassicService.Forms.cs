@@ -53,7 +53,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void ExportDG();
         void OpenAuditAdminDB();
         void OpenQueryAdminDB();
-        System.Windows.Forms.Form OpenAnnouncement(int startMode);
         System.Windows.Forms.Form OpenAnnouncementSearch();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
         System.Windows.Forms.Form GetGalbemexLinkAppRec();

@@ -2,7 +2,7 @@
 // IClassicService.Forms.cs as their forms came in: the payment screen InngGiro2 and the prescription form Reseptutskrift;
 // the others after a re-check of 007's left-out Service pieces, s4-sweep7; s5-frm7: the setup and survey forms frmTimepriser,
 // CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt,
-// frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon).
+// frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement).
 namespace OPUS.BusinessLogic.Interfaces
 {
     public partial interface IClassicService
@@ -36,5 +36,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetPrintoutLabelsForm();
         System.Windows.Forms.Form GetDentalRecordStatForm(bool isStartedFromElderix = false);
         System.Windows.Forms.Form GetCfgGeneralForm();
+        System.Windows.Forms.Form OpenAnnouncement(int startMode);
     }
 }
