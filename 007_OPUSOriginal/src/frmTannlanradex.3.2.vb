@@ -26,23 +26,11 @@ Partial Friend Class frmTannlanradex
         End If
     End Sub
 
-    Private Sub OpusLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAbRisk.Click
-
-    End Sub
-
-    Private Sub lblCalculatedAbRisk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCalculatedAbRisk.Click
-
-    End Sub
-
     ''' <summary>
     ''' All four risk combos call the same update with firstTime set to False.
     ''' </summary>
     Private Sub cboCaries_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCaries.SelectedIndexChanged
         UpdateAbonnemangRisk(False)
-    End Sub
-
-    Private Sub UpdateAbonnemangRisk(ByRef firstTime As Boolean)
-
     End Sub
 
     Private Sub cboParodontitis_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboParodontitis.SelectedIndexChanged
@@ -55,17 +43,6 @@ Partial Friend Class frmTannlanradex
 
     Private Sub cboGeneral_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboGeneral.SelectedIndexChanged
         UpdateAbonnemangRisk(False)
-    End Sub
-
-    Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
-        If Disposing Then
-            ' components stays Nothing when the designer created no container.
-            If Not components Is Nothing Then
-                components.Dispose()
-            End If
-        End If
-        ' Base disposal runs whether Disposing is True or False.
-        MyBase.Dispose(Disposing)
     End Sub
 
 End Class

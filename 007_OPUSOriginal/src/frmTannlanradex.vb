@@ -36,21 +36,6 @@ Partial Friend Class frmTannlanradex
     Public WithEvents FerdigChk As OPUS.UI.General.OpusCheckBox
 
 
-    Private Sub NeitakkChk_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        ' Neitakk cannot be ticked while Ferdig is ticked. Otherwise ticking it needs the user's
-        ' confirmation, and declining leaves it unticked.
-        If (Not NeitakkChk.Checked AndAlso FerdigChk.Checked) Then
-            UserMessage.ShowInformation(UpgradeSupport.LoadResString("THDPas_Ferdig_1") & vbNewLine & UpgradeSupport.LoadResString("THDPas_Ferdig_2"))
-            NeitakkChk.Checked = False
-
-        ElseIf (Not NeitakkChk.Checked AndAlso Not FerdigChk.Checked) Then
-            If (UserMessage.ShowQuestion(UpgradeSupport.LoadResString("THDPas_Tilsyn_1") & vbNewLine & UpgradeSupport.LoadResString("THDPas_Tilsyn_2")) = Windows.Forms.DialogResult.Yes) Then
-                NeitakkChk.Checked = True
-            Else
-                NeitakkChk.Checked = False
-            End If
-        End If
-    End Sub
     Public Sub OpenRiskReport()
         Dim Rservice As New Service
         Dim Url As String
@@ -186,10 +171,6 @@ Partial Friend Class frmTannlanradex
 
     End Sub
 
-    Private Sub cboCaries_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim firstTime As Boolean = False
-        UpdateAbonnemangRisk(firstTime)
-    End Sub
     ''' <summary>
     ''' Skipped during loading and for isBrilato. When firstTime is True, only the calculated label
     ''' is refreshed and the user's cboAbRisk choice is kept.
@@ -215,21 +196,6 @@ Partial Friend Class frmTannlanradex
                 cboAbRisk.SelectedItem = ab
             End If
         End If
-    End Sub
-
-    Private Sub cboParodontitis_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim firstTime As Boolean = False
-        UpdateAbonnemangRisk(firstTime)
-    End Sub
-
-    Private Sub cboTechnical_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim firstTime As Boolean = False
-        UpdateAbonnemangRisk(firstTime)
-    End Sub
-
-    Private Sub cboGeneral_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim firstTime As Boolean = False
-        UpdateAbonnemangRisk(firstTime)
     End Sub
 
     Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
