@@ -35,6 +35,11 @@ Friend Enum Lang As Short
     NOR = 1
     SWE = 2
     FIN = 3
+    ' frmFritekstjournal compares OpusLang with these too: Danish is Denmark's index; OpusLang gives German and a custom
+    ' language no index of their own in this version (both are among every other country, 5): DeDe and Custom are new.
+    Danish = 0
+    DeDe = 7 ' new
+    Custom = 8 ' new
 End Enum
 
 ' rptJournal compares OpusLang with Norsk.eLanguage: the same language indexes under the country names (Iceland has no

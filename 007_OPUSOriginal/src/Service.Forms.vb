@@ -136,19 +136,6 @@ ErrorHandler:
         End Try
     End Function
 
-    Function GetCustomerFreeTextRecord(ByVal v8Hybrid As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetCustomerFreeTextRecord
-        Try
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-                Return New frmFritekstjournal With {.V8Hybrid = v8Hybrid}
-            Else
-                Return Nothing
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     Function GetNotepadForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetNotepadForm
         Try
             If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
@@ -557,47 +544,6 @@ ErrorHandler:
             Case XRayLinkName(8)
                 clsDentalEye2.SendMessage(handle, True, "X")
         End Select
-    End Sub
-
-    ''' <summary>
-    ''' Acts only when the first X-ray link's mode starts with "B", in either case. Names not listed
-    ''' do nothing. Errors are not caught here.
-    ''' </summary>
-    Sub ChangePatientImagingSoftware(ByVal handle As Integer, ByVal v8Hybrid As Boolean, ByVal idx As Integer) Implements BusinessLogic.Interfaces.IClassicService.ChangePatientImagingSoftware
-        Dim xRayMode As String = GlbXRayLink(0).Mode
-        If UCase(Left(xRayMode, 1)) = "B" Then
-            Dim Name As String = GlbXRayLink(0).Name
-
-            Select Case Name
-
-                Case XRayLinkName(11)
-                    XRayVision.StartXVa3("Bar")
-
-                Case XRayLinkName(9)
-                    DentalVision.SendMessage("Background")
-
-                Case XRayLinkName(10)
-                    Dimaxis.SendMessage(handle, xRayMode)
-
-                Case XRayLinkName(16)
-                    StartCustomLink(handle, xRayMode)
-                Case XRayLinkName(17)
-                    StartImageBank(handle, xRayMode)
-
-                Case XRayLinkName(3)
-                    CDR.SendMessage(handle, v8Hybrid, xRayMode)
-
-                Case XRayLinkName(14)
-                    VisiQuick.VQMessage(handle, xRayMode, True)
-
-                Case XRayLinkName(8)
-                    ' ManualStart is read from entry idx, while the name and mode come from entry
-                    ' 0.
-                    Dim ManualStart As Boolean = GlbXRayLink(idx).ManualStart
-                    clsDentalEye2.SendMessage(handle, ManualStart, xRayMode)
-
-            End Select
-        End If
     End Sub
 
     ''' <summary>

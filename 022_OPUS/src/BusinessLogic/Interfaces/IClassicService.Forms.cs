@@ -25,7 +25,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetCfgAccLinkForm();
         System.Windows.Forms.Form GetCfgDigitalNorradorForm();
         void OpenImagingSoftware(int handle, bool v8Hybrid, int idx);
-        void ChangePatientImagingSoftware(int handle, bool v8Hybrid, int idx);
         void CloseImagingSoftware(int handle, bool v8Hybrid, int idx);
         System.Windows.Forms.Form GetCfgTrRefForm();
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
@@ -33,7 +32,6 @@ namespace OPUS.BusinessLogic.Interfaces
         bool OKToOpenBalance(short loadType);
         System.Windows.Forms.Form GetChildDentalCareForm();
         System.Windows.Forms.Form GetNotepadForm();
-        System.Windows.Forms.Form GetCustomerFreeTextRecord(bool v8Hybrid);
         System.Windows.Forms.Form GetListEpikrisForm();
         System.Windows.Forms.Form GetRptTHDForm();
         System.Windows.Forms.Form GetTHDataForm();

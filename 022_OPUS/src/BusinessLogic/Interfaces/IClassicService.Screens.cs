@@ -37,5 +37,7 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetDentalRecordStatForm(bool isStartedFromElderix = false);
         System.Windows.Forms.Form GetCfgGeneralForm();
         System.Windows.Forms.Form OpenAnnouncement(int startMode);
+        void ChangePatientImagingSoftware(int handle, bool v8Hybrid, int idx);
+        System.Windows.Forms.Form GetCustomerFreeTextRecord(bool v8Hybrid);
     }
 }
