@@ -195,6 +195,8 @@ Partial Public Module Norsk
         IS2024 = 202401
         IS2025 = 202501
         IS2026 = 202601
+        ' frmdeftrygd's price lists of the 2022 system (SAM): the same year*100+1 value under its other name.
+        System_SAM_2022_01 = IS2022
     End Enum
 
     Public Enum OpusNRefType25

@@ -229,15 +229,6 @@ ErrorHandler:
 
 
 
-    Function GetCfgTrRefForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgTrRefForm
-        Try
-            Return New frmDefTrygd
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     Function GetCfgDigitalNorradorForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgDigitalNorradorForm
         Try
             Return New frmDigitalNorrador

@@ -275,4 +275,12 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+    Function GetCfgTrRefForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgTrRefForm
+        Try
+            Return New frmDefTrygd
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

@@ -13,4 +13,11 @@ Partial Module modIslandsk
             CreateIcelandicSSN = ""
         End If
     End Function
+
+    ' Written from its caller (frmdeftrygd: the Icelandic price lists' insurance types, as NoRefTypeTekst gives the Norwegian
+    ' ones): no text for the two types stands anywhere, so each is shown by its name; Debitering chooses nothing here.
+    Public Function IsTreatmentTypeText(ByVal TreatmentType As OPUS.BusinessLogic.Enums.Iceland.OpusIsTreatmentType, Optional ByVal Debitering As String = "") As String
+        IsTreatmentTypeText = [Enum].GetName(GetType(OPUS.BusinessLogic.Enums.Iceland.OpusIsTreatmentType), TreatmentType)
+        If IsTreatmentTypeText Is Nothing Then IsTreatmentTypeText = ""
+    End Function
 End Module

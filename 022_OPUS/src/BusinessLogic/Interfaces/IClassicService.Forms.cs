@@ -26,7 +26,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetCfgDigitalNorradorForm();
         void OpenImagingSoftware(int handle, bool v8Hybrid, int idx);
         void CloseImagingSoftware(int handle, bool v8Hybrid, int idx);
-        System.Windows.Forms.Form GetCfgTrRefForm();
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         bool OKToOpenBalance(short loadType);

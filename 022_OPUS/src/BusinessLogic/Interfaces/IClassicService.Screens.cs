@@ -2,7 +2,7 @@
 // IClassicService.Forms.cs as their forms came in: the payment screen InngGiro2 and the prescription form Reseptutskrift;
 // the others after a re-check of 007's left-out Service pieces, s4-sweep7; s5-frm7: the setup and survey forms frmTimepriser,
 // CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt,
-// frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement).
+// frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd).
 namespace OPUS.BusinessLogic.Interfaces
 {
     public partial interface IClassicService
@@ -39,5 +39,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form OpenAnnouncement(int startMode);
         void ChangePatientImagingSoftware(int handle, bool v8Hybrid, int idx);
         System.Windows.Forms.Form GetCustomerFreeTextRecord(bool v8Hybrid);
+        System.Windows.Forms.Form GetCfgTrRefForm();
     }
 }
