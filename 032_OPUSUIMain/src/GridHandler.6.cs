@@ -10,7 +10,6 @@ namespace OPUS.UI.Main
 
     using OPUS.BusinessLogic;
 
-    using OPUS.UI.Defines;
     using OPUS.UI.Components;
     using OPUS.UI.General;
 

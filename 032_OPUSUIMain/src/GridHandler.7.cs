@@ -10,7 +10,6 @@ using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win.UltraWinEditors;
 
 using OPUS.UI.Components;
-using OPUS.UI.Components.InfragisticsWrappers;
 
 using System.Data.SqlTypes;
 

@@ -3,11 +3,7 @@ using System.Data;
 using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win.UltraWinEditors;
 using System.Windows.Forms;
-using OpusGlobalHandler;
 using OPUS.BusinessLogic;
-using ActiveReports.Drawing;
-using MessageBoxDefinitions;
-using Rallavik.BusinessLogic.Forms;
 using OPUS.Global;
 
 namespace OPUS.UI.Main

@@ -10,7 +10,6 @@ using OPUS.Main;
 using OPUS.Global;
 using OPUS.UI.Components;
 using OPUS.UI.General;
-using OPUS.UI.General.Interfaces;
 
 #endregion
 

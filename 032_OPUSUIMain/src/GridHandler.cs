@@ -8,13 +8,11 @@ using System.Data;
 using OPUS.Global;
 using OPUS.Main;
 using OPUS.BusinessLogic.DA.EF;
-using OPUS.PINNacle.WS;
 using OPUS.BusinessLogic;
 using Infragistics.Shared;
 using Infragistics.Win;
 using OPUS.UI.Main.TreatmentList;
 using System.Security.Cryptography;
-using Opus.WS.VASTA;
 
 namespace OPUS.UI.Main
 {
@@ -46,7 +44,6 @@ namespace OPUS.UI.Main
 
         private bool _macroMode;
 
-        public delegate void VelgDiagnoseActionDelegate(OPUS.BusinessLogic.DA.EF.Event e, Material m);
 
         public GridHandler(frmRecordText form, RecordTextData recTextData, VelgDiagnoseActionDelegate velgDiagnose, TreatmentMakro trma)
         {

@@ -18,6 +18,7 @@ namespace OPUS.UI.Main
     using System.Globalization;
     using System.Text;
     using System.Windows.Forms;
+    using ColumnStyle = Infragistics.Win.UltraWinGrid.ColumnStyle;
 
     public class PriceListUI : BaseUI
     {

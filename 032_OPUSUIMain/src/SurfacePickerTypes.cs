@@ -10,6 +10,11 @@ namespace OPUS.UI.Main
         One = 1,
         Two = 2,
         Three = 4,
-        Four = 8
+        Four = 8,
+        // 032's frmPrices reads the same bits under these names (as SurfaceIndex).
+        Surface1 = One,
+        Surface2 = Two,
+        Surface3 = Three,
+        Surface4Plus = Four
     }
 }

@@ -352,6 +352,7 @@ namespace OPUS.UI.Main {
       this.cmdPrices.TabIndex = 29;
       this.cmdPrices.Text = "Edit prices";
       this.cmdPrices.UseVisualStyleBackColor = false;
+      this.cmdPrices.Click += new System.EventHandler(this.cmdPrices_Click);
       // 
       // cmdPriceGroups
       // 

@@ -497,6 +497,11 @@ namespace OPUS.UI.Main {
       f.ShowDialog(this);
     }
 
+    private void cmdPrices_Click(object sender, EventArgs e) {
+      // Opens the price editor without any preset record (Guid.Empty).
+      frmPrices f = new frmPrices(false, System.Guid.Empty);
+      f.ShowDialog();
+    }
     #endregion
     #endregion Misc methods
 

@@ -11,6 +11,7 @@ using OPUS.Data.Main;
 using OPUS.BusinessLogic;
 using System.Diagnostics;
 using OPUS.Main;
+using SurfaceIndex = OPUS.UI.Main.SurfacePickerTypes;
 
 namespace OPUS.UI.Main
 {

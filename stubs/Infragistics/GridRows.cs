@@ -252,7 +252,7 @@ namespace Infragistics.Win.UltraWinGrid
         public Appearance SelectedAppearance { get; set; } = new Appearance();
         public Appearance ButtonAppearance { get; set; } = new Appearance();
         public Appearance ActiveAppearance { get; set; } = new Appearance();
-        public object EditorResolved { get { return null; } }
+        public Infragistics.Win.EmbeddableEditorBase EditorResolved { get { var v = Row.Host.View; return new Infragistics.Win.EmbeddableEditorBase(v != null && IsInEditMode && v.EditingControl is TextBoxBase); } }
         public Control EditorControl { get; set; }
         public object Editor { get; set; }
         public IValueList ValueList { get { return valueList; } set { valueList = value; Row.Invalidate(); } }
@@ -576,7 +576,7 @@ namespace Infragistics.Win.UltraWinGrid
     public class BeforeSortChangeEventArgs : CancelEventArgs { public BeforeSortChangeEventArgs(UltraGridBand band, SortedColumnsCollection sortedColumns) { Band = band; SortedColumns = sortedColumns; } public UltraGridBand Band { get; private set; } public SortedColumnsCollection SortedColumns { get; private set; } }
     public delegate void BeforeSortChangeEventHandler(object sender, BeforeSortChangeEventArgs e);
     public class CancelableRowsEventArgs : CancelEventArgs { }
-    public class FilterRowEventArgs : EventArgs { public UltraGridRow Row { get; internal set; } public bool RowFilteredOut { get; internal set; } }
+    public class FilterRowEventArgs : EventArgs { public UltraGridRow Row { get; internal set; } public bool RowFilteredOut { get; set; } }
     public delegate void FilterRowEventHandler(object sender, FilterRowEventArgs e);
     public class AfterRowFilterChangedEventArgs : EventArgs { public UltraGridColumn Column { get; internal set; } }
     public delegate void AfterRowFilterChangedEventHandler(object sender, AfterRowFilterChangedEventArgs e);
@@ -590,4 +590,14 @@ namespace Infragistics.Win.UltraWinGrid
     public delegate void BeforeRowInsertEventHandler(object sender, BeforeRowInsertEventArgs e);
     public class BeforeEnterEditModeEventArgs : CancelEventArgs { }
     public class AfterRowActivateEventArgs : EventArgs { }
+}
+
+namespace Infragistics.Win
+{
+    /// <summary>The editor of a cell (032's PriceListUI asks whether it holds selectable text: a text box in edit mode).</summary>
+    public class EmbeddableEditorBase
+    {
+        public EmbeddableEditorBase(bool supportsSelectableText) { SupportsSelectableText = supportsSelectableText; }
+        public bool SupportsSelectableText { get; private set; }
+    }
 }

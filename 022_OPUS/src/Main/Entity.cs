@@ -756,6 +756,12 @@ namespace OPUS.Main
         // 055's appointment grid checks the update right on a booking and on a working hour under these names: the
         // Booking and WorkingHour entities under other names.
         UserInterfaceScheduleBooking = Booking,
-        UserInterfaceScheduleWorkingHour = WorkingHour
+        UserInterfaceScheduleWorkingHour = WorkingHour,
+        // 032's price list toolbox (frmPriceListToolBox, the price list's column choice) ties its Close button to
+        // Lists: the price-list entity of frmPriceList (Application_Pricelist) under another name. Its warning when a
+        // surface-related price has no valid surfaces asks for PricelistPricesValidSurfaces, which neither the first
+        // commit's seed nor 070's upgrade steps register: new.
+        Lists = Application_Pricelist,
+        PricelistPricesValidSurfaces = 688
     }
 }

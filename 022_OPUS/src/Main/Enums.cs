@@ -182,7 +182,10 @@ namespace OPUS.Main
         NorwayWithLSF = 0x40000000,
         // 018's blank health declaration (rptHealth) leaves three fields out for Spanish installations; no value in the
         // first commit: new bit that no OpusBuild flag uses.
-        Spanish = 0x10000
+        Spanish = 0x10000,
+        // 032's PriceListUI deletes empty prices on the server before loading the price lists in this country; no
+        // value in the first commit: new bit that no OpusBuild flag uses.
+        Azerbadjan = 0x20000
     }
 
     [Serializable]

@@ -6,6 +6,9 @@ namespace OPUS.Data.Main
         Business = 1,
         Enterprise = 2,
         // 067's LoadComboBox: the Business selection under another name (the active lists of the employee's businesses)
-        Active_For_Business = Business
+        Active_For_Business = Business,
+        // 032's frmPrices offers a new price in every price list: neither owner selection; new (PriceFetcher then
+        // filters on no business or enterprise).
+        All = 3
     }
 }
