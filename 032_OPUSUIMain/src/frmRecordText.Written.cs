@@ -134,7 +134,7 @@ namespace OPUS.UI.Main
         public void ShowPriceFormAndHandleResponse()
         {
             PriceListUI priceListUI = new PriceListUI();
-            priceListUI.ShowDialog(this);
+            priceListUI.DisplayDialog(this);
             _recTextUI.RecTextData.RefreshRecordTextTables();
             _recTextUI.GrdHandler.ShowNewPrices();
         }

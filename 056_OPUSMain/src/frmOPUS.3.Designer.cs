@@ -950,6 +950,7 @@ namespace OPUS.Main
             this.mnuPricelist.Name = "mnuPricelist";
             this.mnuPricelist.Size = new Size(239, 22);
             this.mnuPricelist.Text = "Pricelist";
+            this.mnuPricelist.Click += new System.EventHandler(mnuPricelist_Click);
             //
             // mnuListOfPriceLists
             //

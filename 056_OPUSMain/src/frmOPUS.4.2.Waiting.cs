@@ -215,19 +215,6 @@ namespace OPUS.Main
             new frmShowMessage().Show(e.OpusMessengerObject);
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenPriceList' and no accessible extension method 'OpenPriceList' accepting a first argument of type 'frmOPUS' could be found
-        private void mnuPricelist_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.OpenPriceList(false);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'OpenTreatmentList' and no accessible extension method 'OpenTreatmentList' accepting a first argument of type 'frmOPUS' could be found
         private void mnuTreatmentList_Click(object sender, System.EventArgs e)
         {

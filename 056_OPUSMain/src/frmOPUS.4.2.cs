@@ -206,6 +206,17 @@ namespace OPUS.Main
         #endregion
         #region Tariffer solo executed
         #region mnuPricelist_Click
+        private void mnuPricelist_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.OpenPriceList(false);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
         #endregion
         #region mnuTreatmentList_Click
         #endregion

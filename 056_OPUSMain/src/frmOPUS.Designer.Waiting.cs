@@ -316,8 +316,6 @@ namespace OPUS.Main
             this.mnuEditTemplates.Click += new System.EventHandler(mnuEditTemplates_Click);
             // line 1047
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
-            // line 1054
-            this.mnuPricelist.Click += new System.EventHandler(mnuPricelist_Click);
             // line 1076
             this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
             // line 1083
