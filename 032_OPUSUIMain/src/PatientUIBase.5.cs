@@ -849,6 +849,18 @@ namespace OPUS.UI.Main
         }
 
 
+        private void frmPatient_NewPatientGroup_Click(object sender, System.EventArgs e)
+        {
+            if (OpusGlobal.Instance().HasPatientCategoriesLicence())
+            {
+                ManageCategoriesNew();
+            }
+            else
+            {
+                ManageCategories();
+            }
+        }
+
         private void ManageCategoriesNew()
         {
             // Group ids linked before the dialog opens, including rows marked deleted. A deleted
@@ -867,6 +879,41 @@ namespace OPUS.UI.Main
             _dirty = true;
         }
 
+
+        private void ManageCategories()
+        {
+            var updated = false;
+            var allItemsChecked = new List<CboItemOpus>();
+            var previouslyControlledItems = new List<int>();
+
+            // The dialog fills both lists by reference: groups to add and group ids to remove.
+            var dlg = new frmActorGroup(_dsActorGroups, ref allItemsChecked, ref previouslyControlledItems);
+            var res = dlg.ShowDialog(base.frm);
+            base.frm.Refresh();
+            if (res == DialogResult.OK)
+            {
+                var patientId = (int)((DataRowView) _bmActor.Current).Row["ActorID"];
+
+                foreach (var cboItem in allItemsChecked)
+                {
+                    AddActorGroupToRegistration(patientId, cboItem.ID, cboItem.DisplayedName);
+                }
+                foreach (var groupId in previouslyControlledItems)
+                {
+                    RemoveActorGroupFromRegistration(patientId, groupId);
+                }
+
+                if (_dsActorGroups.HasChanges())
+                {
+                    updated = true;
+                }
+            }
+            if (updated)
+            {
+                _dirty = true;
+            }
+
+        }
 
         private List<int> GetOldConnectedTo()
         {

@@ -265,13 +265,12 @@ namespace OPUS.UI.Main
             _dirty = false;
         }
 
-        // PatientUIBase.cs, InitializeComponent: handlers waiting in PatientUIBase.5/.7.Waiting.cs
+        // PatientUIBase.cs, InitializeComponent: handlers waiting in PatientUIBase.7.Waiting.cs
         private void WaitingHandlers_InitializeComponent()
         {
             this.frmPatient.PrivilixUpdate_Click += cmdPrivilixUpdate_Click;
             this.frmPatient.InvoicingRefNo_Click += cmdInvoicingRefNo_Click;
             this.frmPatient.cmdChangeLastName.Click += cmdChangeLastName_Click;
-            this.frmPatient.NewPatientGroup_Click += frmPatient_NewPatientGroup_Click;
         }
 
         public PatientUIBase(DataSet ds)

@@ -375,6 +375,7 @@ namespace OPUS.UI.Main
             this.frmPatient.Phone2_CheckedChanged += chkPhone2_CheckedChanged;
 
             this.frmPatient.DeletePatientGroup_Click += frmPatient_DeletePatientGroup_Click;
+            this.frmPatient.NewPatientGroup_Click += frmPatient_NewPatientGroup_Click;
             this.frmPatient.RegisterGuardian_Click += frmPatient_RegisterGuardian_Click;
             this.frmPatient.RegisterSecondGuardian_Click += frmPatient_RegisterSecondGuardian_Click;
             this.frmPatient.FormClosing += frmPatient_FormClosing;
