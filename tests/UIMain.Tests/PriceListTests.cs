@@ -1,3 +1,4 @@
+using System.Collections;
 using System.Data;
 using System.Linq;
 using System.Reflection;
@@ -40,6 +41,20 @@ namespace UIMain.Tests
                 Assert.Equal(new[] { "Adult brace", "Brace" }, picker.OrthoCategoryListBox.Items.Cast<TreatmentCodeItem>().Select(i => i.itemName));
                 Assert.Equal(new[] { "Consultation" }, picker.OtherCategoryListBox.Items.Cast<TreatmentCodeItem>().Select(i => i.itemName));
             }
+        }
+        // While the price list is filtered on a group, a price's Groups cell names that group first, the others after it
+        // in their order, joined by " , ".
+        [Fact]
+        public void TheGroupsCellNamesTheFilteredGroupFirst()
+        {
+            PriceListData data = (PriceListData)FormatterServices.GetUninitializedObject(typeof(PriceListData));
+            ArrayList groups = new ArrayList
+            {
+                new TreatmentCodeItem { itemName = "Consultation" },
+                new TreatmentCodeItem { itemName = "Filling" },
+                new TreatmentCodeItem { itemName = "Crown" }
+            };
+            Assert.Equal("Crown , Consultation , Filling", data.GetTextForCell(ref groups, "Crown"));
         }
     }
 }
