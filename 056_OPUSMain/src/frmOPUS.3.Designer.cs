@@ -1151,6 +1151,7 @@ namespace OPUS.Main
             this.mnuMaterials.Name = "mnuMaterials";
             this.mnuMaterials.Size = new Size(239, 22);
             this.mnuMaterials.Text = "Materials/Bonding/Liner";
+            this.mnuMaterials.Click += new System.EventHandler(this.materialsBondingLinerToolStripMenuItem_Click);
             //
             // mnuDBManager
             //

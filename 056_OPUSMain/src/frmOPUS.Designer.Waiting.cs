@@ -352,8 +352,6 @@ namespace OPUS.Main
             this.mnuActivityAuditing.Click += new System.EventHandler(mnuActivityAuditing_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
-            // line 1274
-            this.mnuMaterials.Click += new System.EventHandler(this.materialsBondingLinerToolStripMenuItem_Click);
             // line 1282
             this.mnuDBManager.Click += new System.EventHandler(this.mnuDBManager_Click);
             // line 1290

@@ -235,12 +235,6 @@ namespace OPUS.Main
             OpenEmptyHealth();
         }
 
-        // waits for: The name 'OpenMaterials' does not exist in the current context
-        private void materialsBondingLinerToolStripMenuItem_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            OpenMaterials(false);
-        }
-
         // waits for: The name 'OpenAutoReaderReadFile' does not exist in the current context
         private void mnuReadFile_Click(System.Object sender, System.EventArgs e)
         {

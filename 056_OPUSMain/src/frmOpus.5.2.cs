@@ -373,6 +373,10 @@ namespace OPUS.Main
 
 
 
+        private void materialsBondingLinerToolStripMenuItem_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            OpenMaterials(false);
+        }
        
 
 

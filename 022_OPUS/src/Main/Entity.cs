@@ -762,6 +762,11 @@ namespace OPUS.Main
         // surface-related price has no valid surfaces asks for PricelistPricesValidSurfaces, which neither the first
         // commit's seed nor 070's upgrade steps register: new.
         Lists = Application_Pricelist,
-        PricelistPricesValidSurfaces = 688
+        PricelistPricesValidSurfaces = 688,
+        // 032's materials register (frmMaterials) ties New/Save/Delete and the grid's rights to Materials: the materials
+        // entity 070 registers (Application_Material) under another name; its toolbox button asks DentSelections, which
+        // no seed or upgrade step registers: new.
+        Materials = Application_Material,
+        DentSelections = 689
     }
 }

@@ -18,6 +18,9 @@ namespace OPUS.Main
         Business = 13,
         // 007's UpgradeSupport reads a clinic setting: the clinic is the business.
         Clinic = Business,
+        // 032's frmMaterials reads setting 216 ("Which data on Materials you want to edit/use") under this name; 070's
+        // OpusDBPredef seeds it with setting type 13, the business.
+        FieldDisplayControl = Business,
         // 055's CallingSettings reads the recall notice setting of the owner it names, the active business.
         OwnerSetting = Business,
         // 055's recall settings window saves that same owner's setting under this name.
