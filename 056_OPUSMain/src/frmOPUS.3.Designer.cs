@@ -957,6 +957,7 @@ namespace OPUS.Main
             this.mnuPricelist.Name = "mnuPricelist";
             this.mnuPricelist.Size = new Size(239, 22);
             this.mnuPricelist.Text = "Pricelist";
+            this.mnuPricelist.Click += new System.EventHandler(mnuPricelist_Click);
             //
             // mnuListOfPriceLists
             //
@@ -1158,6 +1159,7 @@ namespace OPUS.Main
             this.mnuMaterials.Name = "mnuMaterials";
             this.mnuMaterials.Size = new Size(239, 22);
             this.mnuMaterials.Text = "Materials/Bonding/Liner";
+            this.mnuMaterials.Click += new System.EventHandler(this.materialsBondingLinerToolStripMenuItem_Click);
             //
             // mnuDBManager
             //

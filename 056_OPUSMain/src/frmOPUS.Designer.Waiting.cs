@@ -300,8 +300,6 @@ namespace OPUS.Main
             this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
             // line 1047
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
-            // line 1054
-            this.mnuPricelist.Click += new System.EventHandler(mnuPricelist_Click);
             // line 1076
             this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
             // line 1083
@@ -338,8 +336,6 @@ namespace OPUS.Main
             this.mnuActivityAuditing.Click += new System.EventHandler(mnuActivityAuditing_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
-            // line 1274
-            this.mnuMaterials.Click += new System.EventHandler(this.materialsBondingLinerToolStripMenuItem_Click);
             // line 1282
             this.mnuDBManager.Click += new System.EventHandler(this.mnuDBManager_Click);
             // line 1290

@@ -756,6 +756,17 @@ namespace OPUS.Main
         // 055's appointment grid checks the update right on a booking and on a working hour under these names: the
         // Booking and WorkingHour entities under other names.
         UserInterfaceScheduleBooking = Booking,
-        UserInterfaceScheduleWorkingHour = WorkingHour
+        UserInterfaceScheduleWorkingHour = WorkingHour,
+        // 032's price list toolbox (frmPriceListToolBox, the price list's column choice) ties its Close button to
+        // Lists: the price-list entity of frmPriceList (Application_Pricelist) under another name. Its warning when a
+        // surface-related price has no valid surfaces asks for PricelistPricesValidSurfaces, which neither the first
+        // commit's seed nor 070's upgrade steps register: new.
+        Lists = Application_Pricelist,
+        PricelistPricesValidSurfaces = 688,
+        // 032's materials register (frmMaterials) ties New/Save/Delete and the grid's rights to Materials: the materials
+        // entity 070 registers (Application_Material) under another name; its toolbox button asks DentSelections, which
+        // no seed or upgrade step registers: new.
+        Materials = Application_Material,
+        DentSelections = 689
     }
 }
