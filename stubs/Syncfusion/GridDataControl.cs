@@ -13,7 +13,7 @@ using System.Windows.Markup;
 
 namespace Syncfusion.Windows.Controls.Grid
 {
-    public class GridDataControl : DataGrid
+    public partial class GridDataControl : DataGrid
     {
         public GridDataControl()
         {
@@ -78,7 +78,8 @@ namespace Syncfusion.Windows.Controls.Grid
             Columns.Clear();
             foreach (GridDataVisibleColumn column in VisibleColumns)
             {
-                var gridColumn = new DataGridTextColumn { Header = column.HeaderText ?? column.MappingName, Binding = new Binding(column.MappingName) };
+                DataGridColumn gridColumn = column.CellTemplate != null ? column.CreateTemplateColumn()
+                    : new DataGridTextColumn { Header = column.HeaderText ?? column.MappingName, Binding = new Binding(column.MappingName) };
                 column.GridColumn = gridColumn;
                 column.Apply();
                 Columns.Add(gridColumn);
@@ -101,7 +102,7 @@ namespace Syncfusion.Windows.Controls.Grid
         }
     }
 
-    public class GridDataVisibleColumn : DependencyObject
+    public partial class GridDataVisibleColumn : DependencyObject
     {
         private bool isHidden;
         private string headerText;
@@ -140,6 +141,7 @@ namespace Syncfusion.Windows.Controls.Grid
             GridColumn.Header = headerText ?? MappingName;
             GridColumn.Visibility = isHidden ? Visibility.Collapsed : Visibility.Visible;
             GridColumn.Width = width.ToDataGridLength();
+            ApplyAllow();
         }
     }
 
@@ -188,7 +190,7 @@ namespace Syncfusion.Windows.Controls.Grid
         public string Description { get; set; }
     }
 
-    public class GridDataStyleInfo : DependencyObject
+    public partial class GridDataStyleInfo : DependencyObject
     {
         public string CellType { get; set; }
 

@@ -8,7 +8,7 @@ using System.Windows.Media;
 
 namespace Syncfusion.Windows.Controls.Grid
 {
-    public class GridDataControlModel
+    public partial class GridDataControlModel
     {
         private readonly GridDataControl _grid;
 
@@ -44,11 +44,13 @@ namespace Syncfusion.Windows.Controls.Grid
             get
             {
                 object record = rowIndex > 0 && rowIndex <= _grid.Items.Count ? _grid.Items[rowIndex - 1] : null;
-                return new GridDataStyleInfo
+                var style = new GridDataStyleInfo
                 {
                     CellType = rowIndex == 0 ? "HeaderCell" : "TextBox",
                     CellIdentity = new GridDataCellIdentity { Record = record }
                 };
+                SetCellValue(style, rowIndex, columnIndex, record);
+                return style;
             }
         }
 

@@ -71,6 +71,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenIcelandSjukraEventArgs), new[] { "Rallavik.UI.Wpf.View.IcelandSjukraView" } },
                 { typeof(OpenCountyInvoicingEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmCountyInvoicing" } },
                 { typeof(OpenPerioStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.PerioStatisticsView", "Rallavik.UI.Wpf.ViewModel.PerioStatisticsViewModel" } },
+                { typeof(OpenPediatricStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPediatricsStatistics" } },
             };
             HashSet<string> built = BuiltTypes();
             Assert.Contains("Rallavik.UI.Wpf.Windows.frmMdiChild", built);
