@@ -1,3 +1,4 @@
+using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
 using OPUS.BusinessLogic.Extensions;

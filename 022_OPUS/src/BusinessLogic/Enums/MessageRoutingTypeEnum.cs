@@ -4,6 +4,8 @@ namespace OPUS.BusinessLogic
     public enum MessageRoutingTypeEnum
     {
         EXTERNAL = 1,
-        INTERNAL = 2
+        INTERNAL = 2,
+        // new (006 ctrlDialogueSender: a dialogue routed to a service shows the clinic's name and number; no SQL gives the value)
+        Service = 3
     }
 }
