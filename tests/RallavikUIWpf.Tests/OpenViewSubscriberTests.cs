@@ -72,6 +72,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenCountyInvoicingEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmCountyInvoicing" } },
                 { typeof(OpenPerioStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.PerioStatisticsView", "Rallavik.UI.Wpf.ViewModel.PerioStatisticsViewModel" } },
                 { typeof(OpenPediatricStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPediatricsStatistics" } },
+                { typeof(OpenEconomicScedularStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmEconomicScedularStatistic" } },
             };
             HashSet<string> built = BuiltTypes();
             Assert.Contains("Rallavik.UI.Wpf.Windows.frmMdiChild", built);
