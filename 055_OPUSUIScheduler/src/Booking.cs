@@ -198,5 +198,26 @@ namespace OPUS.UI.Scheduler
                 copy._treatments.Add(t);
             return copy;
         }
+
+        /// <summary>
+        /// The patient's age group on the given day (ePatientHealthGroup's bands: up to 2, 3-19, 20-64, 65 and up);
+        /// None without a patient or a date of birth. UIScheduler.GetPatientColour colours the booking by it.
+        /// </summary>
+        public OPUS.Data.Scheduler.ePatientHealthGroup GetPatientHealthGroup(DateTime date)
+        {
+            if (Patient == null || Patient.BirthDate <= DateTime.MinValue)
+                return OPUS.Data.Scheduler.ePatientHealthGroup.None;
+            DateTime birth = Patient.BirthDate;
+            int age = date.Year - birth.Year;
+            if (date.Date < birth.Date.AddYears(age))
+                age--;
+            if (age <= 2)
+                return OPUS.Data.Scheduler.ePatientHealthGroup.ChildSlotAge;
+            if (age <= 19)
+                return OPUS.Data.Scheduler.ePatientHealthGroup.ChildAge;
+            if (age <= 64)
+                return OPUS.Data.Scheduler.ePatientHealthGroup.YoungAdult;
+            return OPUS.Data.Scheduler.ePatientHealthGroup.OldAge;
+        }
     }
 }

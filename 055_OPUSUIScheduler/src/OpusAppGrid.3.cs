@@ -505,5 +505,142 @@ namespace OPUS.UI.Scheduler
 				return false;
 			}
 		}
+
+		protected override void OnKeyUp(KeyEventArgs e)
+		{
+			try
+			{
+				if (ActiveCell.Initialized)
+				{
+					// Enter always reports the current block with the block flag set.
+					if (e.KeyData==Keys.Enter)
+					{
+						// If a block has been dragged over, process it
+						if (this._selStartCell.Initialized && GridSelectionChanged!=null)
+						{
+							GridSelectionChanged(this,new OpusAppGridEventArgs(_selStartCell,_selEndCell,true));
+							e.Handled=true;
+						}
+					}
+					else if (e.KeyData == Keys.PageUp)
+						// check for the control key (show full screen previous)
+						DoScroll(eScroll.LargeChange, eScrollDirection.Up);
+					else if (e.KeyData == Keys.PageDown)
+						// check for the control key (show full screen next)
+						DoScroll(eScroll.LargeChange, eScrollDirection.Down);
+					
+					if (e.Modifiers==Keys.Control)
+					{
+						// Control has been pragged
+						switch(e.KeyData ^ Keys.Control)
+						{
+							case Keys.Left:
+								// When shift is already being dragged over the block,
+								if (NavigateOutsideOfCurrentSelection!=null)
+									NavigateOutsideOfCurrentSelection(this,new OpusAppNavigateEventArgs(OpusAppNavigateEventArgs.enumOpusAppNavigate.NavFullScreen_Left));
+								e.Handled=true;
+								break;
+							case Keys.Right:
+								// When shift is already being dragged over the block,
+								if (NavigateOutsideOfCurrentSelection!=null)
+									NavigateOutsideOfCurrentSelection(this,new OpusAppNavigateEventArgs(OpusAppNavigateEventArgs.enumOpusAppNavigate.NavFullScreen_Right));
+								e.Handled=true;
+								break;
+
+							case Keys.Up:
+								DoScroll(eScroll.SmallChange, eScrollDirection.Up);
+								e.Handled=true;
+								break;
+							case Keys.Down:
+								DoScroll(eScroll.SmallChange, eScrollDirection.Down);
+								e.Handled=true;
+								break;
+
+							case Keys.E:
+								SchedulerUI sui = new SchedulerUI();
+								sui.ChangeDate(System.DateTime.Now,false,true);
+								break;
+						}
+						// Returning here, and in the default case below, skips base.OnKeyUp for
+						// these keys.
+						return;
+					}
+					else if (e.Modifiers==Keys.Shift || e.Modifiers==Keys.None)
+					{
+						// Shift Has been pressed
+						Keys key;
+						if (e.Modifiers==Keys.Shift)
+							key=e.KeyData ^ Keys.Shift;
+						else
+							key=e.KeyData;
+
+						Cell newCell;
+						switch(key)
+						{
+							case Keys.Left:
+                                newCell = new Cell(ActiveCell.Row, ActiveCell.Col - 1, this.RowTime, new DateTime(1900, 1, 1), null);
+                                e.Handled=true;
+								break;
+							case Keys.Right:
+                                newCell = new Cell(ActiveCell.Row, ActiveCell.Col + 1, this.RowTime, new DateTime(1900, 1, 1), null);
+                                e.Handled=true;
+								break;
+
+							case Keys.Up:
+                                newCell = new Cell(ActiveCell.Row - 1, ActiveCell.Col, this.RowTime, new DateTime(1900, 1, 1), null);
+                                e.Handled=true;
+								break;
+							case Keys.Down:
+                                newCell = new Cell(ActiveCell.Row + 1, ActiveCell.Col, this.RowTime, new DateTime(1900, 1, 1), null);
+                                e.Handled=true;
+								break;
+							default:
+								return;
+						}
+
+						// Check to see if the new Cell is offscreen, and process the event
+						if (newCell.Col<0)
+						{
+							if (NavigateOutsideOfCurrentSelection!=null)
+								NavigateOutsideOfCurrentSelection(this,new OpusAppNavigateEventArgs(OpusAppNavigateEventArgs.enumOpusAppNavigate.NavOneDay_Left));
+							newCell.Col=0;
+						}
+						else
+						{
+							if (newCell.Col>this._columns.Count -1)
+							{
+								if (NavigateOutsideOfCurrentSelection!=null)
+									NavigateOutsideOfCurrentSelection(this,new OpusAppNavigateEventArgs(OpusAppNavigateEventArgs.enumOpusAppNavigate.NavOneDay_Right));
+								newCell.Col=_columns.Count -1;
+							}
+						}
+
+						// Shift extends the selection from its start. A bare arrow collapses it to
+						// the new cell, after storing the previous bounds.
+						if (e.Modifiers==Keys.Shift)
+							// When shift is already being dragged over the block,
+							ChangeSelection(newCell);
+						else
+						{
+							// We are performing a key drag operation
+
+							// Increment, and reset the index count
+							_prevSelEndCell=SelEndCell;
+							_prevSelStartCell=SelStartCell;
+							_selStartCell=_selEndCell=_activeCell=newCell;
+						}
+						Graphics gr=this.CreateGraphics();
+						MarkSelection(gr);
+						gr.Dispose();
+					}
+                }
+            }
+			catch (Exception ex)
+			{
+				HandleError(ex);
+			}
+
+			base.OnKeyUp (e);
+		}
 	}
 }

@@ -3,12 +3,10 @@
 //   private void bookingMI_Click(object sender, EventArgs e)  --  CS0246: The type or namespace name 'OpusPatient' could not be found
 //   private OpusContextMenu GetPopupWorkPeriodMenu(WorkingHour workingHour)  --  CS0117: 'eWorkingHourStatus' does not contain a definition for 'Planned'
 //   private void HideControls(bool visible)  --  CS0117: 'PlannerSettings' does not contain a definition for 'UseClassicWorkHoursView'
-//   private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayIconsOnBooking'
-//   private void cmdProviderSetting_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerEmployee'
+//   private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayIconsOnBooking' and no accessible extension method 'DisplayIconsOnBooking' accepting a first argument of type 'OpusAppGrid' could be found
+//   private void cmdProviderSetting_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerEmployee' and no accessible extension method 'OpenPlannerEmployee' accepting a first argument of type 'UIScheduler' could be found
 //   private void mnuPreBlock_Click(object sender, EventArgs e)  --  CS0103: The name 'NewPreblock' does not exist in the current context
 //   private void mnuPreDef_Click(object sender, EventArgs e)  --  CS0103: The name 'NewBooking' does not exist in the current context
-//   private void Calendar_DateSelected(object sender, EventArgs e)  --  CS0103: The name 'PopulateGrid' does not exist in the current context
-//   private void mnuToDay_Click(object sender, EventArgs e)  --  CS0103: The name 'PopulateGrid' does not exist in the current context
 using System;
 using System.Data;
 using System.Drawing;
@@ -428,40 +426,6 @@ namespace OPUS.UI.Scheduler
                     bool autoInvoice = selected.AutoInvoice;
                     NewBooking(sender, e, categoryGUID, Convert.ToInt32(selectedBookingModel["Duration"]), selectedBookingModel["Description"].ToString(), false, selectedBookingModel, autoInvoice);
                 }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        /// <summary>
-        /// Show calendar select date for starting day
-        /// </summary>
-        private void Calendar_DateSelected(object sender, EventArgs e)
-        {
-            // The picked date is only the request. After population, startingDate is reset to the
-            // grid's first column date, which may differ.
-            startingDate = ((OpusMonthCalendar)this.frmScheduler.monthCalendar1).SelectionStart;
-            ((OpusMonthCalendar)this.frmScheduler.monthCalendar1).Visible = false;
-            PopulateGrid(true, false, false);
-            startingDate = _appGrid.Columns[0].Date.Date;
-        }
-
-        /// <summary>
-        /// Set to today and populate grid
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void mnuToDay_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                startingDate = System.DateTime.Now;
-                PopulateGrid(false, false, false);
-                // Realigns startingDate to the first column the grid actually shows, with the time
-                // part dropped.
-                startingDate = _appGrid.Columns[0].Date.Date;
             }
             catch (Exception ex)
             {

@@ -280,5 +280,39 @@ namespace OPUS.UI.Scheduler
             // _menuSBIndex.
             _menuSBIndex = 1;
         }
+
+        /// <summary>
+        /// Show calendar select date for starting day
+        /// </summary>
+        private void Calendar_DateSelected(object sender, EventArgs e)
+        {
+            // The picked date is only the request. After population, startingDate is reset to the
+            // grid's first column date, which may differ.
+            startingDate = ((OpusMonthCalendar)this.frmScheduler.monthCalendar1).SelectionStart;
+            ((OpusMonthCalendar)this.frmScheduler.monthCalendar1).Visible = false;
+            PopulateGrid(true, false, false);
+            startingDate = _appGrid.Columns[0].Date.Date;
+        }
+
+        /// <summary>
+        /// Set to today and populate grid
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuToDay_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                startingDate = System.DateTime.Now;
+                PopulateGrid(false, false, false);
+                // Realigns startingDate to the first column the grid actually shows, with the time
+                // part dropped.
+                startingDate = _appGrid.Columns[0].Date.Date;
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

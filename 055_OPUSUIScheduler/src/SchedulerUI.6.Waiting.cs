@@ -6,18 +6,16 @@
 //   public bool BookSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid Boo  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
 //   private bool frmSearch_BookSearchedTime(object sender)  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
 //   private bool SearchFreeBlock(object sender, OpusSearchBookingEventArgs e)  --  CS0266: Cannot implicitly convert type 'int' to 'byte'. An explicit conversion exists
-//   private void PrintAbsentee(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'PrintAbsenteeLetter'
-//   private void DeletePreblock_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblock'
-//   private void DeletePreblockSerie_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblockSerie'
-//   private void Form_Closed(object sender, System.EventArgs e)  --  CS0103: The name 'RefreshForm' does not exist in the current context
-//   private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'SaveBooking'
-//   private void EditPreDef_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBookingModel'
-//   private void OpenPlannerNote(object sender,OpusAppMouseEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerNote'
-//   private void DeleteBooking(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeleteBooking'
+//   private void PrintAbsentee(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'PrintAbsenteeLetter' and no accessible extension method 'PrintAbsenteeLetter' accepting a first argument of type 'UIScheduler' could be found
+//   private void DeletePreblock_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblock' and no accessible extension method 'DeletePreblock' accepting a first argument of type 'UIScheduler' could be found
+//   private void DeletePreblockSerie_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblockSerie' and no accessible extension method 'DeletePreblockSerie' accepting a first argument of type 'UIScheduler' could be found
+//   private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'SaveBooking' and no accessible extension method 'SaveBooking' accepting a first argument of type 'UIScheduler' could be found
+//   private void EditPreDef_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBookingModel' and no accessible extension method 'OpenBookingModel' accepting a first argument of type 'UIScheduler' could be found
+//   private void OpenPlannerNote(object sender,OpusAppMouseEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerNote' and no accessible extension method 'OpenPlannerNote' accepting a first argument of type 'UIScheduler' could be found
+//   private void DeleteBooking(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeleteBooking' and no accessible extension method 'DeleteBooking' accepting a first argument of type 'UIScheduler' could be found
 //   private void DisplaySearch()  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private bool FreeAppmtBlockSearched(object sender, OpusSearchBookingEventArgs e)  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private void SwitchPlanner_Click(object sender, System.EventArgs e)  --  CS0103: The name 'SetPlanner' does not exist in the current context
-//   public bool ShowSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid Boo  --  CS0103: The name 'ChangeDate' does not exist in the current context
 using System;
 using System.Data;
 using System.Windows.Forms;
@@ -510,31 +508,6 @@ namespace OPUS.UI.Scheduler
 			PopulateBookings(true,true,true);
 		}
 
-		private void Form_Closed(object sender, System.EventArgs e)
-		{
-			// The visible hour range, the day choice, the planner and the timeline flag are stored
-			// before closing so the next session opens the same way.
-			_objUI.groupSettings[PlannerSettings.MinRow].Value = _appGrid.MinRow.ToMinutes;
-			_objUI.groupSettings[PlannerSettings.MaxRow].Value = _appGrid.MaxRow.ToMinutes;
-
-			if (_showNoOfDaysButton != null)
-			{
-				_objUI.groupSettings[PlannerSettings.DefaultDays].Value = _showNoOfDaysButton;
-			}
-
-			_objUI.groupSettings[PlannerSettings.LastUsedPlanner].Value = _objUI.plannerID;
-
-			_objUI.groupSettings[PlannerSettings.DisplayTimeLine].Value = _appGrid.DisplayTimeLine;
-			
-			_objUI.SaveSchedulerSettings();
-
-			if (timer != null)
-			{
-				// Unhooks the refresh timer so it doesn't tick against a closed form.
-				timer.Tick -= new EventHandler(RefreshForm);
-			}
-		}
-
 		private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)
 		{
 			Booking booking = (Booking)e.TimeSlot;
@@ -771,80 +744,6 @@ namespace OPUS.UI.Scheduler
 				_objUI.plannerID = _lastPlannerID;
 				_lastPlannerID = oldPlanner;
 				SetPlanner();
-			}
-		}
-
-		public bool ShowSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid BookingCategoryGUID)
-		{
-			try
-			{
-				bool found = false;
-				bool _moveableDateFound = false;
-				// Each outer pass checks the visible columns and, if the resource exists in view
-				// but not on that date, moves the view to the date and tries again. The 100 passes
-				// bound the loop if the date never shows up.
-				for (int counter = 0; !found && counter < 100; counter++)
-				{		
-					for (int i = 0; !found && i < _appGrid.Columns.Count; i++)
-					{
-						if (found)
-						{
-							break;
-						}
-
-						Column column = _appGrid.Columns[i];
-						if (column.IsEmployee)
-						{
-							continue;
-						}
-						if (selectedTimeSlot.Resource.ID == column.Resource.ID)
-						{
-							_moveableDateFound = true;
-						}
-						if (TimeSlots.CompareDate(column.Date, selectedTimeSlot.Date))
-						{
-							// A positive resource ID needs a column of that same resource and
-							// scrolls to the slot. Zero or a negative ID accepts the first
-							// non-employee column on that date.
-							if (selectedTimeSlot.Resource.ID > 0)
-							{
-								if (selectedTimeSlot.Resource.ID != column.Resource.ID)
-								{
-									continue;
-								}
-								found = true;
-								selectedTimeSlot.Resource = column.Resource;
-								selectedTimeSlot.Col = column.Col;
-								_appGrid.SearchBooking = new Booking(selectedTimeSlot, PrideString, BookingCategoryGUID);
-								_appGrid.GoToTimeSlot(selectedTimeSlot);
-								_appGrid.Refresh();
-								return true;
-							}
-							found = true;
-							selectedTimeSlot.Resource = column.Resource;
-							selectedTimeSlot.Col = column.Col;
-							_appGrid.SearchBooking = new Booking(selectedTimeSlot, PrideString, BookingCategoryGUID);
-							_appGrid.Refresh();
-							return true;
-						}
-					}
-					// The view is only moved when the slot's resource appears among the visible
-					// columns; otherwise the search gives up at once instead of paging the view.
-					if (!found & _moveableDateFound)
-					{
-						ChangeDate(selectedTimeSlot.Date, false, false);
-					}
-					else
-					{
-						return false;
-					}
-				}
-				return false;
-			}
-			catch (Exception ex)
-			{
-				HandleError(ex);
-				return false;
 			}
 		}
     }

@@ -178,5 +178,104 @@ namespace OPUS.UI.Scheduler
 
 
 		#endregion
+
+		private void Form_Closed(object sender, System.EventArgs e)
+		{
+			// The visible hour range, the day choice, the planner and the timeline flag are stored
+			// before closing so the next session opens the same way.
+			_objUI.groupSettings[PlannerSettings.MinRow].Value = _appGrid.MinRow.ToMinutes;
+			_objUI.groupSettings[PlannerSettings.MaxRow].Value = _appGrid.MaxRow.ToMinutes;
+
+			if (_showNoOfDaysButton != null)
+			{
+				_objUI.groupSettings[PlannerSettings.DefaultDays].Value = _showNoOfDaysButton;
+			}
+
+			_objUI.groupSettings[PlannerSettings.LastUsedPlanner].Value = _objUI.plannerID;
+
+			_objUI.groupSettings[PlannerSettings.DisplayTimeLine].Value = _appGrid.DisplayTimeLine;
+			
+			_objUI.SaveSchedulerSettings();
+
+			if (timer != null)
+			{
+				// Unhooks the refresh timer so it doesn't tick against a closed form.
+				timer.Tick -= new EventHandler(RefreshForm);
+			}
+		}
+
+		public bool ShowSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid BookingCategoryGUID)
+		{
+			try
+			{
+				bool found = false;
+				bool _moveableDateFound = false;
+				// Each outer pass checks the visible columns and, if the resource exists in view
+				// but not on that date, moves the view to the date and tries again. The 100 passes
+				// bound the loop if the date never shows up.
+				for (int counter = 0; !found && counter < 100; counter++)
+				{		
+					for (int i = 0; !found && i < _appGrid.Columns.Count; i++)
+					{
+						if (found)
+						{
+							break;
+						}
+
+						Column column = _appGrid.Columns[i];
+						if (column.IsEmployee)
+						{
+							continue;
+						}
+						if (selectedTimeSlot.Resource.ID == column.Resource.ID)
+						{
+							_moveableDateFound = true;
+						}
+						if (TimeSlots.CompareDate(column.Date, selectedTimeSlot.Date))
+						{
+							// A positive resource ID needs a column of that same resource and
+							// scrolls to the slot. Zero or a negative ID accepts the first
+							// non-employee column on that date.
+							if (selectedTimeSlot.Resource.ID > 0)
+							{
+								if (selectedTimeSlot.Resource.ID != column.Resource.ID)
+								{
+									continue;
+								}
+								found = true;
+								selectedTimeSlot.Resource = column.Resource;
+								selectedTimeSlot.Col = column.Col;
+								_appGrid.SearchBooking = new Booking(selectedTimeSlot, PrideString, BookingCategoryGUID);
+								_appGrid.GoToTimeSlot(selectedTimeSlot);
+								_appGrid.Refresh();
+								return true;
+							}
+							found = true;
+							selectedTimeSlot.Resource = column.Resource;
+							selectedTimeSlot.Col = column.Col;
+							_appGrid.SearchBooking = new Booking(selectedTimeSlot, PrideString, BookingCategoryGUID);
+							_appGrid.Refresh();
+							return true;
+						}
+					}
+					// The view is only moved when the slot's resource appears among the visible
+					// columns; otherwise the search gives up at once instead of paging the view.
+					if (!found & _moveableDateFound)
+					{
+						ChangeDate(selectedTimeSlot.Date, false, false);
+					}
+					else
+					{
+						return false;
+					}
+				}
+				return false;
+			}
+			catch (Exception ex)
+			{
+				HandleError(ex);
+				return false;
+			}
+		}
 	}
 }

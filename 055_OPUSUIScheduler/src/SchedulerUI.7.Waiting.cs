@@ -12,12 +12,11 @@
 //   private void GetWaitingList()  --  CS0117: 'WaitingListDataSelection' does not contain a definition for 'OnlyForProvidingResource'
 //   private void gridWaitingList_InitializeRow(object sender, InitializeRowEventArgs e)  --  CS0246: The type or namespace name 'GridItemBase' could not be found
 //   private void ActorChanged(object sender, OpusCustomerChangedEventArgs e)  --  CS0117: 'OpusCountry' does not contain a definition for 'Qatar'
-//   private void OpenEmpDay(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenEmployeeDay'
+//   private void OpenEmpDay(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenEmployeeDay' and no accessible extension method 'OpenEmployeeDay' accepting a first argument of type 'UIScheduler' could be found
 //   private void MovePatient(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
 //   private void MoveClinic(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
 //   private void MoveIncorrect(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
 //   private void MoveDay(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
-//   private void FindBooking(object sender, OpusFindBookingEventArgs e)  --  CS0103: The name 'ChangeDate' does not exist in the current context
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -380,83 +379,6 @@ namespace OPUS.UI.Scheduler
 	private void MoveDay(object sender, EventArgs e)
 	{
 		MoveAppmnt(isAllDay: true);
-	}
-
-	private void FindBooking(object sender, OpusFindBookingEventArgs e)
-	{
-		try
-		{
-			Booking booking = e.Booking;
-			bool found = false;
-			bool dateChanged = false;
-			// The loop runs at most twice. The first pass searches the current view, a miss
-			// switches the view to the booking's date, and a second miss shows the message and
-			// breaks out.
-			while (!found)
-			{
-				for (int i = 0; !found && i < _appGrid.Columns.Count; i++)
-				{
-					Column column = _appGrid.Columns[i];
-					// Employee columns are skipped, and only columns on the booking's date can
-					// match.
-					if (!found && !column.IsEmployee && TimeSlots.CompareDate(column.Date, booking.Date))
-					{
-						// A booking with no resource takes the first non-employee column on its
-						// date. One with a resource must match that column's resource ID.
-						if (booking.Resource != null)
-						{
-							if (booking.Resource.ID == column.Resource.ID)
-							{
-								found = true;
-								// The column's own Resource, Col and Column objects are copied
-								// onto the booking before it is selected, so the selection points
-								// at the grid's instances.
-								booking.Resource = column.Resource;
-								booking.Col = column.Col;
-								booking.Column = column;
-								// Clearing first leaves the found booking as the only selection.
-								_appGrid.SelectedTimeSlots.Clear();
-								_appGrid.SelectedTimeSlots.Add(booking);
-								((Control)_appGrid).Refresh();
-							}
-						}
-						else
-						{
-							found = true;
-							booking.Resource = column.Resource;
-							booking.Col = column.Col;
-							booking.Column = column;
-							_appGrid.SelectedTimeSlots.Clear();
-							_appGrid.SelectedTimeSlots.Add(booking);
-							((Control)_appGrid).Refresh();
-						}
-					}
-				}
-				if (!found)
-				{
-					// dateChanged is only set after ChangeDate, so this message comes only after
-					// the date switch has already been tried.
-					if (dateChanged && !found)
-					{
-						// The sender is cast to a Form for the message owner, so this handler
-						// expects to be raised by a form.
-						UserMessage.ShowInformation((IWin32Window)(Form)sender, "The searched appointment can not be shown in current view of the appointmentbook!");
-						break;
-					}
-					else
-					{
-						// The date is changed only once. If the booking is still not found
-						// afterwards, the branch above ends the loop.
-						ChangeDate(booking.Date, false, true);
-						dateChanged = true;
-					}
-				}
-			}
-		}
-		catch (Exception ex)
-		{
-			HandleError(ex);
-		}
 	}
     }
 }

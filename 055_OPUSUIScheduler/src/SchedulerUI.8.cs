@@ -78,5 +78,101 @@ namespace OPUS.UI.Scheduler {
 
 		#region Refresh timer
 		#endregion
+
+		private void RefreshFormTimer()
+        {
+			if(timer != null) {
+                timer.Tick -= this.RefreshForm;
+			}
+			// The setting is multiplied by 100000 ms, so a value of 3 gives a 300000 ms, or
+			// five-minute, refresh interval. The handler is removed from the old timer before a
+			// new one is created, so each call leaves only one subscription.
+			int intervall = (int)_objUI.groupSettings[PlannerSettings.ActivityResetTimeOut].Value;
+			timer = new System.Windows.Forms.Timer();
+			this.timer.Interval = intervall * 100000;
+			timer.Enabled = true;
+            this.timer.Tick += this.RefreshForm;
+		}
+
+		/// <summary>
+		/// When the first menu entry is chosen, recreates the deleted working hours of the schedule
+		/// batch under the cursor. Existing work periods in the affected weeks are deleted for all
+		/// loaded resources first.
+		/// </summary>
+		private void lstSchemaBatch_MouseDown(object sender, System.Windows.Forms.MouseEventArgs e) {
+			if (e.Button == MouseButtons.Right) {
+
+                _menuSBIndex = 0;
+
+				frmScheduler.cmnuSchemaBatch.Show(frmScheduler.lstSchemaBatch, new Point(e.X, e.Y));
+				//Wait for the user's choice of context menu
+				Application.DoEvents();
+
+				if (_menuSBIndex == 1) {
+					// The item is taken from the click position. A click below the last item gives
+					// -1 and ends the action.
+					int index = frmScheduler.lstSchemaBatch.IndexFromPoint(e.X, e.Y);
+					if (index < 0) {
+						return;
+					}
+					CboItemOpus cboItem = (CboItemOpus)frmScheduler.lstSchemaBatch.Items[index];
+
+					if (UserMessage.ShowQuestion(frmScheduler, Properties.Resources.ResText_ReCreateWorkinghours + cboItem.DisplayedName + "?") == DialogResult.Yes) {
+
+						DataSet dsWP = OpusGlobal.Instance().SchedulerWebService.GetDeletedWorkPeriodBySchemaBatchID(cboItem.ID);
+						
+						string strWeeks = "";
+						int iComp = 0;
+
+						DataView dv = dsWP.Tables["WorkPeriod"].DefaultView;
+						dv.Sort = "PeriodStart ASC";
+						foreach (DataRow dr in dv.Table.Rows) {
+							DateTime dt = (DateTime)(dr["PeriodStart"]);
+							// A week number is the count of whole weeks since 1 January 1990. For
+							// example, 1 January 2000 is 3652 days later, which is week 521.
+							TimeSpan ts = dt.Subtract(new DateTime(1990, 1, 1));
+							int iWeek = (int)ts.TotalDays / 7;
+
+							// Rows in the same week as the previous row add nothing. A
+							// comma-separated list of week numbers results.
+							if (iComp != iWeek) {
+								if (strWeeks.Length == 0) {
+									strWeeks = iWeek.ToString();
+								} else {
+									strWeeks = strWeeks + ", " + iWeek.ToString();
+								}
+							}
+
+							iComp = iWeek;
+						}
+
+						string strResource = "";
+						// The resource list covers every resource loaded in the planner, not only
+						// those of the batch.
+						foreach (Resource r in _objUI.resources.AllValues) {
+							if (strResource.Length == 0) {
+								strResource += r.ID.ToString();
+							} else {
+								strResource = strResource + "," + r.ID.ToString();
+							}
+						}
+
+						// Deleting the weeks first and then recreating the batch keeps the
+						// recreated hours from being stacked on existing ones in the same weeks.
+						OpusGlobal.Instance().SchedulerWebService.DeleteWorkPeriodByOpusWeek(true, OpusGlobal.Instance().ActiveUser.UserID, OpusGlobal.Instance().ActiveEmployee.ActorID, strWeeks, strResource, "", false);
+						OpusGlobal.Instance().SchedulerWebService.RecreateSchemaBatch(cboItem.ID);
+
+						UserMessage.ShowInformation(frmScheduler, Properties.Resources.ResText_WorkinghoursCreated);
+						
+						//Reload data
+                        PopulateBookings(true, true, false);
+
+						LoadSchemaBatch();
+
+						SetLastWorkPeriodInfo();
+					}
+				}
+			}
+		}
 	}
 }

@@ -1,6 +1,5 @@
-// Left out with the members it calls: what SchedulerUI.Written.cs would do once the handlers below build (each waits
-// in a SchedulerUI.N.Waiting.cs piece, see the project file): reading the shown days anew from the database
-// (PopulateGrid, waiting for the facade's booking conversion), and the subscriptions of the waiting handlers.
+// Left out with the members it calls: the subscriptions of the handlers that still wait (each in a
+// SchedulerUI.N.Waiting.cs piece, see the project file); WireForm (SchedulerUI.Written.cs) takes each as it builds.
 using System;
 using OPUS.Global;
 using OPUS.UI.General;
@@ -9,20 +8,12 @@ namespace OPUS.UI.Scheduler
 {
     public partial class SchedulerUI : BaseUI
     {
-        /// <summary>Reloads the shown days from the database (the refresh timer, the form's refresh, a saved move).</summary>
-        private void RefreshForm(object sender, EventArgs e)
-        {
-            PopulateGrid(true, true, false);
-        }
-
         /// <summary>The rest of WireForm: the form's events whose handlers wait, and the facade's and OpusGlobal's events.</summary>
         private void WireFormWaiting()
         {
             frmScheduler f = frmScheduler;
-            f.Form_Closed += Form_Closed;
             f.PopupTimeSlotMenu += PopupTimeSlotMenu;
             f.ToolBar_ButtonClick += ToolBar_ButtonClick;
-            f.Calendar_DateSelected += Calendar_DateSelected;
             f.OpenBooking += OpenBooking;
             f.RepeatPreBlock += RepeatPreBlock;
             f.OpenNewBooking += OpenNewBooking;
@@ -47,7 +38,6 @@ namespace OPUS.UI.Scheduler
             f.SearchFreeBlock += SearchFreeBlock;
             f.OpenPlannerNote += OpenPlannerNote;
             f.DeleteBooking += DeleteBooking;
-            f.Form_Refresh += RefreshForm;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
             f.MovePatient += MovePatient;
             f.MoveClinic += MoveClinic;
@@ -63,8 +53,6 @@ namespace OPUS.UI.Scheduler
             f.RepeatNotWeekend += RepeatNotWeekend;
             f.RepeatWeek += cmdRepeatWeek;
             f.DeleteWeek += cmdDeleteWeek;
-            f.SchemaBatch_MouseDown += lstSchemaBatch_MouseDown;
-            f.ToDay_Click += mnuToDay_Click;
             f.MenuItemPrintScheduler += PrintScheduler;
             f.SetSchedulerView += SetView;
             f.SendSMSReminder += mnuSendSMSReminder_Click;
@@ -73,13 +61,11 @@ namespace OPUS.UI.Scheduler
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
             OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
-            _objUI.FindBooking += FindBooking;
             frmScheduler.Closed += delegate
             {
                 OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
                 OpusGlobal.Instance().ActiveCustomerChanged -= ActorChanged;
                 OpusGlobal.Instance().RefreshSchedulerForms -= opusGlobal_RefreshSchedulerForms;
-                _objUI.FindBooking -= FindBooking;
             };
         }
     }

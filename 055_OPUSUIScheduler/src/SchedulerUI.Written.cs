@@ -1,8 +1,8 @@
 // Written: the piece of SchedulerUI that holds its fields, its constructors and what its pieces call and stood
-// nowhere in the first commit (SetPermissions here; RefreshForm, which waits, in SchedulerUI.Written.Waiting.cs).
+// nowhere in the first commit (SetPermissions, RefreshForm).
 // Worked out from the uses: UIScheduler's GetSchedulerForm opens the book with new SchedulerUI(this, mdiParentSize).frm,
 // the grid's Ctrl+E makes a SchedulerUI() and changes its date, and the pieces read and set the fields below.
-// frmScheduler hands each user action on through its events; the constructor subscribes the built handlers to them.
+// frmScheduler hands each user action on through its events; the constructor subscribes the built handlers to them and fills the grid.
 using System;
 using System.Data;
 using System.Drawing;
@@ -82,6 +82,12 @@ namespace OPUS.UI.Scheduler
         private string _resResizePersonalWorkingHourError;
         private string _resSelectEmployeeFailed;
 
+        /// <summary>
+        /// The user under which the online booking (BELSAVEL) registers its bookings: UIScheduler marks a booking
+        /// registered by it as booked from BELSAVEL. Null (nothing in the client fetches it) marks none.
+        /// </summary>
+        internal static int? BELSAVELUserId { get; set; }
+
         /// <summary>A controller without a form or a facade (the grid's Ctrl+E makes one and changes its date).</summary>
         public SchedulerUI()
         {
@@ -106,9 +112,8 @@ namespace OPUS.UI.Scheduler
             LoadEmployees();
             LoadSchemaBatch();
             // The shown days (from Monday while no planner is chosen) and the planner's resources make the grid's
-            // columns, as PopulateGrid lays them before it fills in the bookings.
-            IniPlannerDates(null, null, false);
-            _appGrid.Resources = _objUI.resources;
+            // columns; PopulateGrid lays them out and fills in the working hours, bookings, preblocks and notes.
+            PopulateGrid(true, true, false);
         }
 
         /// <summary>The facade, under the name most pieces use.</summary>
@@ -140,12 +145,28 @@ namespace OPUS.UI.Scheduler
             f.RegisterBooking_Click += RegisterBooking_Click;
             f.SchemaBatchRestore_Click += mnuSchemaBatchRestore_Click;
             f.BeforeDragDrop += BeforeDragDrop;
+            f.Form_Closed += Form_Closed;
+            f.Calendar_DateSelected += Calendar_DateSelected;
+            f.Form_Refresh += RefreshForm;
+            f.SchemaBatch_MouseDown += lstSchemaBatch_MouseDown;
+            f.ToDay_Click += mnuToDay_Click;
+            _objUI.FindBooking += FindBooking;
+            frmScheduler.Closed += delegate
+            {
+                _objUI.FindBooking -= FindBooking;
+            };
         }
 
         /// <summary>The user's rights that the menus read: preblock models of type 7 need the right to change preblocks.</summary>
         private void SetPermissions(OpusGlobal opusGlobal)
         {
             hasPermissionToEditPreblock = opusGlobal.Permission.HasAccess(Entity.PreblockModel, Permission.Update);
+        }
+
+        /// <summary>Reloads the shown days from the database (the refresh timer, the form's refresh, a saved move).</summary>
+        private void RefreshForm(object sender, EventArgs e)
+        {
+            PopulateGrid(true, true, false);
         }
     }
 }

@@ -300,5 +300,282 @@ namespace OPUS.UI.Scheduler
 
         #region CommunicationTemplate, events
         #endregion
+
+        /// <summary>
+        /// Setdate in scheduler by calend or next button.
+        /// </summary>
+        private DateTime SetStartDate(int moveNo, DateTime startDate)
+        {
+            if (moveNo < 0)
+            {
+                while (moveNo < 0)
+                {
+                    startDate = startDate.AddDays(-1);
+                    // Hidden weekdays are skipped only for a fixed weekday planner. Otherwise each
+                    // step is a single calendar day. drPlanner is read without a null check here,
+                    // so a planner row must be loaded before any negative day move.
+                    if (_appGrid.ObjUI.drPlanner.ShowWhenEmpWorks == false && (OpusWeekDay)_appGrid.ObjUI.drPlanner.ShowWeekDay != OpusWeekDay.None)
+                    {
+                        // The test uses bit (DayOfWeek - 1) of ShowWeekday. Monday gives 2^0 = 1
+                        // and Friday gives 2^4 = 16. Sunday gives 2^-1 = 0.5, which the int cast
+                        // turns into 0, so Sunday never passes this test. Example: mask 31
+                        // starting from Monday with moveNo -1 steps to Sunday (0, and 31 is not
+                        // above 64), then Saturday (32 & 31 = 0), then stops on Friday (16 & 31 =
+                        // 16).
+                        while ((((int)Math.Pow(2, (int)((int)startDate.DayOfWeek - 1))) & (int)_appGrid.ObjUI.drPlanner.ShowWeekDay) == 0)
+                        {
+                            // Sunday can only be kept through this check, and only when
+                            // ShowWeekday is above 64, meaning a flag above the Saturday bit is
+                            // set.
+                            if (startDate.DayOfWeek == DayOfWeek.Sunday && _appGrid.ObjUI.drPlanner.ShowWeekDay > 64)
+                                break;
+                            startDate = startDate.AddDays(-1);
+                        }
+                    }
+                    moveNo++;
+                }
+            }
+            return startDate;
+        }
+
+        private string GetEmployeeList()
+        {
+            // The form is created here if needed, because its controls are read just below.
+            if (frmScheduler == null)
+                frmScheduler = new frmScheduler(_objUI, mdiParentSize);
+
+            // The result is a comma-separated list of IDs with the active employee first, for
+            // example "12, 15, 20". Other providers are appended only when provider view is on and
+            // the view is not Group.
+            string employeeIDs = OpusGlobal.Instance().ActiveEmployee.ActorID.ToString();
+            if (frmScheduler.chkViewProviders.Checked && (frmScheduler.SchedulerView != eSchedulerView.Group))
+            {
+                foreach (ListViewItem item in frmScheduler.chkLstEmployee.Items)
+                {
+                    CboColourItemOpus tempCboColourItem = (CboColourItemOpus)item.Tag;
+                    employeeIDs = employeeIDs + ", " + tempCboColourItem.ID.ToString();
+                }
+            }
+            return employeeIDs;
+        }
+
+        private void PopulateBookings(bool renewData, bool repopulateBookings, bool movePrevious)
+        {
+            // Slots and hours are cleared so that columns do not keep entries from the previous
+            // dates.
+            foreach (Column column in _appGrid.Columns)
+            {
+                column.Timeslots.Clear();
+                column.WorkingHours.Clear();
+            }
+            _appGrid.SearchBooking = null;
+            PerformanceLogger.Instance.LogPerformance("DB select working periods", "Start", "PopulateBookings");
+            // renewData is passed by ref and may be changed here. The converters below receive the
+            // updated value. A true result forces the bookings to be repopulated.
+            if (objUI.GetBookingsWorkingHoursFromDB(_appGrid.Columns, ref renewData, GetEmployeeList(), _noOfDaysVisible, _workWeek, movePrevious))
+            {
+                repopulateBookings = true;
+            }
+            PerformanceLogger.Instance.LogPerformance("DB select", "End", "PopulateBookings");
+           
+            _appGrid.WorkingHours = objUI.ConvertDataToWorkingHours(objUI.dsWorkPeriod, _appGrid.Columns, renewData, repopulateBookings, eWorkingHourStatus.Active, frmScheduler);
+            _appGrid.Bookings = objUI.ConvertDataToBookings(objUI.dsSchedulerBooking, _appGrid.Columns, renewData, repopulateBookings, true, true, frmScheduler);
+            // This marks the loaded rows as unchanged, so later change tracking on the DataSet
+            // starts from this state.
+            objUI.dsSchedulerBooking.AcceptChanges();
+            _appGrid.PreBlocks = objUI.ConvertDataToPreblocks(objUI.dsPreblock, renewData, repopulateBookings, frmScheduler);
+            // Grey areas are built from _appGrid.Bookings, so this must follow the booking
+            // assignment.
+            _appGrid.GreyAreas = objUI.CreateGreyAreas(_appGrid.Bookings, _appGrid.Columns, frmScheduler);
+
+            _appGrid.SwitchTimeSlotView();
+            _appGrid.ShowWarningIfBookingIsOutsideView();
+        }
+
+        /// <summary>
+        /// Month moves use AddMonths and week moves use 7-day steps. Backward day moves go through
+        /// SetStartDate so that hidden weekdays are skipped. Forward day moves just add days, and
+        /// IniPlannerDates drops the hidden ones.
+        /// </summary>
+        private void ChangeDate(int moveNo, bool moveNoIsMonth, bool moveNoIsWeek = false)
+        {
+            if (moveNoIsMonth)
+            {
+                startingDate = startingDate.AddMonths(moveNo);
+            }
+            else if (moveNoIsWeek)
+            {
+                startingDate = startingDate.AddDays(moveNo * 7);
+            }
+            else if (moveNo < 0)
+            {
+                startingDate = SetStartDate(moveNo, startingDate);
+            }
+            else
+            {
+                startingDate = startingDate.AddDays(moveNo);
+            }
+            // Any move of zero or less counts as moving backward, which changes how
+            // IniPlannerDates picks the first day.
+            this.PopulateGrid(true, false, moveNo <= 0);
+            // The first column is read back because IniPlannerDates may move the start, for
+            // example to a Monday or to a previous period. At least one column must exist.
+            startingDate = _appGrid.Columns[0].Date.Date;
+        }
+
+        private void PopulateGrid(bool renewData, bool repopulateBookings, bool movePrevious)
+        {
+            Cursor tempCursor = Cursor.Current;
+            Cursor.Current = Cursors.WaitCursor;
+            try
+            {
+                if (!ValidateColumnCount())
+                    return;
+
+                OpusGlobal opusGlobal = OpusGlobal.Instance();
+                if (_appGrid == null)
+                    _appGrid = new OpusAppGrid();
+                // The current grid selection is carried into _selectedBookings before the reload.
+                // An earlier entry with the same ID is replaced, so the selection survives the
+                // rebuild without duplicates.
+                foreach (TimeSlot item in _appGrid.SelectedTimeSlots)
+                {
+                    bool found = false;
+                    for (int i = 0; !found && i < _selectedBookings.Count; i++)
+                    {
+                        TimeSlot booking = _selectedBookings[i];
+                        if (booking.ID == item.ID)
+                        {
+                            // The booking was also found in the _selectedBookings collection
+                            if (_selectedBookings.GetByID(booking.ID) != null)
+                            {
+                                found = true;
+                                _selectedBookings.Remove(booking.ID);
+                            }
+                        }
+                    }
+                    _selectedBookings.Add(item);
+                }
+                foreach (Column column in _appGrid.Columns)
+                {
+                    column.WorkingHours.Clear();
+                }
+                // The dates must be set before bookings load, because PopulateBookings reads
+                // _appGrid.Columns.
+                IniPlannerDates(null, null, movePrevious);
+                _appGrid.Resources = objUI.resources;
+
+                PerformanceLogger.Instance.LogPerformance("Populate bookings", "Start", "PopulateGrid");
+                PopulateBookings(renewData, repopulateBookings, movePrevious);
+                PerformanceLogger.Instance.LogPerformance("Populate planner notes", "Start", "PopulateGrid");
+                PopulatePlannerNotes();
+                _appGrid.EmployeeID = opusGlobal.ActiveEmployee.ActorID;
+                _appGrid.BusinessID = opusGlobal.ActiveBusiness.ActorID;
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return;
+            }
+            finally
+            {
+                // The previous cursor is restored even on an early return or after an error.
+                Cursor.Current = tempCursor;
+            }
+        }
+
+        private void ChangeDate(ToolStripItem tbButton)
+        {
+            int moveNo = 1;
+            if (tbButton.Equals(frmScheduler.toolStripButtonNext6Months) || tbButton.Equals(frmScheduler.toolStripButtonNext12Months))
+            {
+                if (tbButton.Equals(frmScheduler.toolStripButtonNext6Months))
+                {
+                    moveNo = 6;
+                }
+                else
+                {
+                    moveNo = 12;
+                }
+                this.ChangeDate(moveNo, true);
+            }
+            else if (tbButton.Equals(frmScheduler.toolStripButtonNextMonth) || tbButton.Equals(frmScheduler.toolStripButtonPrevMonth))
+            {
+                if (tbButton.Equals(frmScheduler.toolStripButtonPrevMonth))
+                {
+                    moveNo = -1;
+                }
+                else if (tbButton.Equals(frmScheduler.toolStripButtonNextMonth))
+                {
+                    moveNo = 1;
+                }
+                this.ChangeDate(moveNo, true);
+            }
+            else if (tbButton.Equals(frmScheduler.toolStripButtonNextWeek) || tbButton.Equals(frmScheduler.toolStripButtonPrevWeek))
+            {
+                if (tbButton.Equals(frmScheduler.toolStripButtonPrevWeek))
+                {
+                    moveNo = -1;
+                }
+                else if (tbButton.Equals(frmScheduler.toolStripButtonNextWeek))
+                {
+                    moveNo = 1;
+                }
+                this.ChangeDate(moveNo, false, true);
+            }
+            else if (tbButton.Name == "toolStripButtonPrevView")
+            {
+                // In work-week mode, one view is one week.
+                if (_workWeek)
+                {
+                    this.ChangeDate(-1, false, true);
+                    return;
+                }
+
+                // Otherwise the view steps back by as many shown days as are visible. For example,
+                // 5 visible days gives -5.
+                moveNo = _noOfDaysVisible * -1;
+                this.ChangeDate(moveNo, false);
+            }
+            else if (tbButton.Name == "toolStripButtonPrevDay")
+            {
+                moveNo = -1;
+                this.ChangeDate(moveNo, false);
+            }
+            else if (tbButton.Name == "toolStripButtonToday")
+            {
+                this.ChangeDate(DateTime.Now, false, true);
+            }
+            else if (tbButton.Name == "toolStripButtonNextDay")
+            {
+                moveNo = 1;
+                this.ChangeDate(moveNo, false);
+            }
+            else if (tbButton.Name == "toolStripButtonNextView")
+            {
+                if (_workWeek)
+                {
+                    this.ChangeDate(1, false, true);
+                    return;
+                }
+
+                // The next view starts the day after the last visible column, so at least one
+                // column must exist.
+                this.ChangeDate(_appGrid.Columns[_appGrid.Columns.Count - 1].Date.AddDays(1), false, false);
+            }
+            else
+            {
+                // Any other button moves one day forward.
+                this.ChangeDate(moveNo, false);
+            }
+        }
+
+        public void ChangeDate(DateTime date, bool movePrevious, bool renewData)
+        {
+            startingDate = date;
+            this.PopulateGrid(renewData, false, movePrevious);
+            // This resyncs startingDate with the first day actually shown, as in the int overload.
+            startingDate = _appGrid.Columns[0].Date.Date;
+        }
     }
 }

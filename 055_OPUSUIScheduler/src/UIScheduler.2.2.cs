@@ -353,5 +353,278 @@ namespace OPUS.UI.Scheduler
             }
             return greyBookings;
 		}
+
+		/// <summary>
+		/// Converts the planner data into a list of bookings
+		/// </summary>
+		/// <param name="renewData">If true, fetched data (_fetchedBookings) are renewed, else the old bookings are used</param>
+		/// <param name="repopulateBookings">If true, bookings are recreated from dsBooking</param>
+		/// <returns></returns>
+		internal TimeSlots ConvertDataToBookings(DataSet dsBooking, Columns columns, bool renewData, bool repopulateBookings, bool showBookingDescription, bool createVirturalBookings, Form parentForm)
+		{
+			//Get active employee and business
+			int employeeID = OPUS.Global.OpusGlobal.Instance().ActiveEmployee.ActorID;
+
+			//If renewData==true then fetched data are renewed, else the old bookings are used
+		    TimeSlots bookings;
+		    // When the cache is reused, the same instance is changed in place, so callers holding
+		    // _fetchedBookings see the updates.
+		    if (renewData || _fetchedBookings == null)
+		    {
+		        bookings = new TimeSlots();
+		    }
+		    else
+		    {
+		        bookings = _fetchedBookings;
+		    }        
+			//If repopulateBookings=true, all bookings are recreated from dsBooking
+			if (repopulateBookings && dsBooking != null)
+			{
+				foreach (DataRow bok in dsBooking.Tables["Booking"].Rows)
+				{
+					if (bok["Journal"] != System.DBNull.Value)
+					{
+						int journalID = (int)bok["Journal"];
+					}
+
+					Resource res = null;
+                    int respEmployeeID = 0;
+                    if (bok["Resource_ID"] != System.DBNull.Value)
+                    {
+                        DataRow[] resrow = dsResourceList.Tables["Resource"].Select("ResourceID = " + bok["Resource_ID"]);
+                        if (resrow.Length > 0)
+                        {
+                            // The resource is looked up by name in the planner's columns.
+                            res = resources[resrow[0]["ResourceName"].ToString()];
+
+                            //If the booking is registered at a resource not existing in the planner, 
+                            //create a new resource object instead
+                            if(res==null)
+                            {
+                                // When the resource is not one of the planner's columns, a
+                                // stand-alone resource object is built from the list row so the
+                                // booking still has a resource.
+                                string description = "";
+                                if (resrow[0]["Description"] != System.DBNull.Value)
+                                    description = resrow[0]["Description"].ToString();
+                                res = new Resource((int)resrow[0]["ResourceID"], resrow[0]["ResourceName"].ToString(), resrow[0]["ResourceName"].ToString(), resrow[0]["ResourceName"].ToString(), description);
+                            }
+                        }
+                    }
+
+					//the patient
+					DataRow[] drPatients = bok.GetChildRows("Patient");
+					OPUS.Data.Main.Patient patient;
+					if (drPatients.Length > 0)
+						patient = new OPUS.Data.Main.Patient(drPatients[0]);
+					else
+						patient = new OPUS.Data.Main.Patient();
+					
+					//Get the employee number of the responsible employee
+					string employeeNo = "";
+					// ToString() of DBNull gives an empty string, so this test also skips a null
+					// RespEmployee_ID.
+					if (bok["RespEmployee_ID"].ToString() != "")
+					{
+                        DataRow[] respEmp = bok.GetChildRows("Employee");
+                        if (respEmp.Length > 0)
+                        {
+                            if (respEmp[0]["EmployeeNo"] != System.DBNull.Value)
+                                employeeNo = respEmp[0]["EmployeeNo"].ToString();
+
+                            respEmployeeID = (int)respEmp[0]["ActorID"];
+                        }
+
+					}
+
+						string label = "";
+                        string dublin = "";
+                        string company = "";
+						if (showBookingDescription == true)
+						{							
+							label = GetBookingCaption(patient, employeeNo, 0);
+                            // dublin is the caption with a leading new line, used after the
+                            // bracketed part of a virtual booking's caption.
+                            dublin = "\n" + label;
+                            // With this setting, the label starts with "[resource, company]" and a
+                            // new line. For example, resource "Room 2" and company "Clinic" give
+                            // "[Room 2, Clinic]\n" in front of the caption.
+                            if (groupSettings[PlannerSettings.DisplayPatientBusinessAndResource].ValueToBool())
+                            {
+                                string blueBit = "";
+                                if (res != null && !string.IsNullOrWhiteSpace(res.Name.Trim()))
+                                    blueBit = res.Name.Trim();
+                                if (bok["Business_ID"] != System.DBNull.Value)
+                                {
+                                    if (blueBit.Length > 0) blueBit += ", ";
+                                    company = GetCompanyName((int) bok["Business_ID"]);
+                                    blueBit += company;
+                                    // company keeps a leading ", " so it can be put straight after
+                                    // the resource name in virtual captions.
+                                    company = ", " + company;
+                                }
+                                if (blueBit.Length > 0)
+                                {
+                                    blueBit = "[" + blueBit + "]\n";
+                                    label = blueBit + label;
+                                }
+                            }
+						}
+                        // A booking without a resource is shown only when the active employee is
+                        // responsible for it, and it goes in the "Personal" column. Other such
+                        // bookings are left out.
+                        if (res == null)
+                        {
+                            //Personal booking
+                            if (respEmployeeID == employeeID)
+                            {
+                                int bookingID = (int)bok["BookingID"];
+                                // An existing entry with the same ID is removed before the new one
+                                // is added, so a booking is never listed twice after a repopulate.
+                                if (bookings.GetByID(bookingID) != null)
+                                {                                        
+                                    bookings.Remove(bookingID);
+                                }
+                                res = resources["Personal"];
+                                Booking b = ConvertDataRowToBooking(bok, res, label, patient, employeeNo);
+                                bookings.Add(b);
+                            }                            
+                        } 
+                        else 
+                        {
+                            int bookingID = (int)bok["BookingID"];
+                            if (bookings.GetByID(bookingID) != null)
+                            {                                        
+                                bookings.Remove(bookingID);
+                            }
+
+                            OPUS.UI.Scheduler.Booking b = ConvertDataRowToBooking(bok, res, label, patient, employeeNo);
+                            bookings.Add(b); 
+
+                            //**Create virtual bookings
+                            //*A virtual booking is a booking aimed for periods that don't really represent a booking (actualy bookings)
+
+                            //**For each period which has EmployeeID == user logged in
+                            //Create a new virtual booking based on the general one, but for that period
+                                if (createVirturalBookings == true)
+                                {
+                                int periodNo = 1;
+                                foreach (Period p in b.Periods)
+                                {
+                                    if (p.EmployeeID == employeeID)
+                                    {
+                                    res = resources["Personal"];
+                                    if (res != null)
+                                    {
+
+                                    // Virtual booking IDs are negative, built from the booking ID
+                                    // and period number. BookingID 42 and period 2 give -(42000 +
+                                    // 2) = -42002. Any earlier copy with that ID is removed first
+                                    // so a reload replaces it instead of adding a second one.
+                                    if (bookings.GetByID((b.BookingID * 1000 + periodNo) * -1) != null)
+                                    {                                     
+                                        bookings.Remove((b.BookingID * 1000 + periodNo) * -1);
+                                    }
+                                    DateTime date = new DateTime(b.Date.Year, b.Date.Month, b.Date.Day, p.StartHour, p.StartMinute, 0);
+                                    // The copy starts at the period's own start time and lasts
+                                    // only as long as the period, so it shows just this provider's
+                                    // share of the booking.
+                                    Booking vb = new Booking(b.TsBooking, res, patient, (b.BookingID * 1000 + periodNo) * -1, p.EmployeeID, 0, b.Recall_GUID, b.RecallBatch_GUID, date, p.Duration, b.Caption, b.Description, b.Colour, b.TreatmentColor, Color.LightBlue, b.Busy, b.EmployeeNo, 0);
+                                    vb.DentalRecordOK = b.DentalRecordOK;
+                                    vb.RegByUserID = b.RegByUserID;
+                                    vb.RegByUserName = b.RegByUserName;
+
+                                    vb.Patient = b.Patient;
+                                    vb.CreationTime = b.CreationTime;
+                                    vb.LastModificationTime = b.LastModificationTime;
+
+                                    vb.IsRecurring = b.IsRecurring;
+                                    vb.BookingCode = b.BookingCode;
+                                    vb.Busy = b.Busy;
+                                    vb.Private = b.Private;
+                                    vb.AllDayEvent = b.AllDayEvent;
+                                    vb.Status = b.Status;
+                                    vb.OriginalBookingID = b.OriginalBookingID;
+
+                                    vb.SetToBeCalled = b.SetToBeCalled;
+                                    vb.Called = b.Called;
+                                    vb.DeliveryMessageType = b.DeliveryMessageType;
+                                    vb.AnnouncedDidNotTurnUp = b.AnnouncedDidNotTurnUp;
+                                    vb.AnnouncedDidNotTurnUpDate = b.AnnouncedDidNotTurnUpDate;
+                                    vb.SMS = b.SMS;
+                                    vb.SMSSent = b.SMSSent;
+                                    vb.SMSReminder = b.SMSReminder;
+
+                                    vb.QuickCallSystem = b.QuickCallSystem;
+                                    vb.PatientHasArrived = b.PatientHasArrived;
+                                    vb.BusinessID = b.BusinessID;
+
+                                    vb.BookingCategoryGUID = b.BookingCategoryGUID;
+                                    vb.PatientColor = b.PatientColor;
+                                    vb.Cost = b.Cost;
+
+                                    vb.Virtual = true;
+
+                                    // The caption of the copy names the source resource and
+                                    // company, then the usual label, so the copy points back to
+                                    // where the real booking is.
+                                    vb.Caption = "[" + b.Resource.Name.Trim() + company + "]" + dublin;
+
+
+
+                                    // The period ID is negated, like the booking ID, so it cannot
+                                    // match a stored period.
+                                    Period np = new Period(p.PeriodID * -1, vb, p.StartHour, p.StartMinute, p.Duration, p.Position, "", p.Colour, p.Pride);
+                                    np.EmployeeID = p.EmployeeID;
+                                    vb.Periods.Add(np);
+                                    //**Add treatments to the clone as well
+                                    foreach (Treatment t in b.Treatments)
+                                    {
+                                        Treatment nt = new Treatment(t.lnkBookingTreatmentID, t.TreatmentGUID, t.Text, t.PrintoutText, t.Price, t.IsMain, t.ItemCodeGroup_ID);
+                                        nt.PriceRateType = t.PriceRateType;
+                                        nt.PriceList_GUID = t.PriceList_GUID;
+                                        nt.InsurancePriceList_GUID = t.InsurancePriceList_GUID;                                  
+                                        // The treatment record object is shared with the source
+                                        // treatment, not copied.
+                                        nt.DataBookingTreatmentItem = t.DataBookingTreatmentItem;
+                                        nt.DentalRecord_ID = t.DentalRecord_ID;                                                                    
+                                        vb.Treatments.Add(nt);
+                                    }
+
+
+                                    bookings.Add(vb);
+                                    }
+                                    }
+                                    // The period number goes up for every period, not only for
+                                    // matching ones, so a period keeps the same virtual ID whoever
+                                    // else works on the booking.
+                                    periodNo++;
+                                }
+
+                                }
+                        }
+				}
+			}
+
+            // The cache and the same-day index are only kept for the main scheduler form. Other
+            // callers just get the returned list.
+            if (parentForm != null && parentForm.GetType() == typeof(OPUS.UI.Scheduler.frmScheduler))
+		    {
+		        _fetchedBookings = bookings;
+                // The index must be rebuilt before the supplement is added, because building it
+                // replaces the whole dictionary.
+                BuildSameDayIndex(bookings);
+                // The database query for other providers runs only when data was renewed or
+                // repopulated, or on the first call. Otherwise the earlier result is merged into
+                // the rebuilt index again.
+                if (renewData || repopulateBookings || _otherProviderSameDayBookings == null)
+                {
+                    _otherProviderSameDayBookings = FetchOtherProviderSameDayBookings(bookings);
+                }
+                SupplementSameDayIndex(_otherProviderSameDayBookings);
+            }
+
+            return bookings;
+		}
 	}
 }

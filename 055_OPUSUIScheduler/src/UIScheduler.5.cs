@@ -379,5 +379,299 @@ namespace OPUS.UI.Scheduler
             GetSchedulerSettings();
         }
         #endregion dynamic
+
+        /// <summary>
+        /// Gets the bookings working hours from DB.
+        /// </summary>
+        /// <param name="columns">The columns.</param>
+        /// <param name="renewData">if set to <c>true</c> [renew data].</param>
+        /// <param name="employeeList">The employee list.</param>
+        /// <param name="noOfDays">The no of days.</param>
+        /// <param name="workWeek">if set to <c>true</c> [work week].</param>
+        /// <param name="movePrevious">if set to <c>true</c> [move previous].</param>
+        /// <returns>System.Boolean.</returns>
+        ///
+        internal bool GetBookingsWorkingHoursFromDB(Columns columns, ref bool renewData, string employeeList, int noOfDays, bool workWeek, bool movePrevious)
+        {
+            int employeeID = ((Employee)OpusGlobal.Instance().ActiveEmployee).ActorID;
+            bool dataLoaded = false;
+            bool reload = false;
+            DateTime endDate = displayToDate;
+            int iDaysToFetch = 0;
+
+            // The cache keeps one FetchedDataItem per active employee and records the date range
+            // already loaded. It is rebuilt empty on first use or when renewData asks for fresh
+            // data, and any later range then counts as not yet loaded.
+            if (arrBookingsHash == null || renewData)
+            {
+                arrBookingsHash = new Hashtable();
+            }
+            FetchedDataItem fetchedData = null;
+            if (this.arrBookingsHash.Contains(employeeID) == true)
+            {
+                fetchedData = (FetchedDataItem)arrBookingsHash[employeeID];
+                dataLoaded = true;
+                // When the view starts before the cached range, the cached start moves back. If
+                // the view also ends inside the cached range, displayToDate is widened to the
+                // cached end, so one reload covers both parts.
+                if (displayFromDate < fetchedData.StartDate)
+                {
+                    reload = true;
+
+                    fetchedData.StartDate = displayFromDate;
+                    if (displayToDate >= fetchedData.EndDate)
+                    {
+                        fetchedData.EndDate = displayToDate;
+                        fetchedData.Fetched = DateTime.Now;
+                    }
+                    else
+                    {
+                        displayToDate = fetchedData.EndDate;
+                    }
+                }
+                else if (displayToDate > fetchedData.EndDate)
+                {
+                    reload = true;
+                    fetchedData.EndDate = displayToDate;
+                    if (displayFromDate <= fetchedData.StartDate)
+                    {
+                        fetchedData.StartDate = displayFromDate;
+                        fetchedData.Fetched = DateTime.Now;
+                    }
+                    else
+                    {
+                        DateTime startDate = displayToDate.AddDays(-30);
+                        displayFromDate = new DateTime(Math.Max(fetchedData.StartDate.Ticks, startDate.Ticks));
+                    }
+                }
+            }
+            if (dataLoaded == false || reload == true)
+            {
+                // This sets how many days to list after the current view. A work week lists 7 days
+                // when 6 or 7 are shown, and 5 otherwise. The day views list 4 days when 1 or 2
+                // are shown. Any count above 7 gives 0, so no days are listed and endDate stays at
+                // displayToDate.
+                if (workWeek)
+                {
+                    if (noOfDays == 6 || noOfDays == 7)
+                    {
+                        iDaysToFetch = 7;
+                    }
+                    else
+                    {
+                        iDaysToFetch = 5;
+                    }
+                }
+                else
+                {
+                    iDaysToFetch = noOfDays;
+                    switch (noOfDays)
+                    {
+                        case 1:
+                            iDaysToFetch = 4;
+                            break;
+                        case 2:
+                            iDaysToFetch = 4;
+                            break;
+                        case 3:
+                            iDaysToFetch = 3;
+                            break;
+                        case 4:
+                            iDaysToFetch = 4;
+                            break;
+                        case 5:
+                            iDaysToFetch = 5;
+                            break;
+                        case 6:
+                            iDaysToFetch = 6;
+                            break;
+                        case 7:
+                            iDaysToFetch = 7;
+                            break;
+                        default:
+                            iDaysToFetch = 0;
+                            break;
+                    }
+                }
+                // The listed days start on the day after the shown range. Moving backwards lists
+                // nothing here, so the load ends at the current displayToDate.
+                DateTime getFromDate = displayToDate.AddDays(1);
+                if (movePrevious)
+                {
+                    iDaysToFetch = 0;
+                }
+                // A work week always starts its list on a Monday. This steps back day by day to
+                // the Monday on or before getFromDate, so at most 6 steps are taken.
+                if (workWeek)
+                {
+                    bool monday = false;
+                    while (monday == false)
+                    {
+                        if (getFromDate.DayOfWeek == DayOfWeek.Monday)
+                        {
+                            monday = true;
+                        }
+                        else
+                        {
+                            getFromDate = getFromDate.AddDays(-1);
+                        }
+                    }
+                }
+                Dates vecDays = new Dates();
+                bool workdayFound = false;
+
+                if (workWeek && iDaysToFetch > 0)
+                {
+                    while (vecDays.Count < iDaysToFetch)
+                    {
+                        vecDays.Add(new DateToDisplay(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0)));
+                        getFromDate = getFromDate.AddDays(1);
+                    }
+                }
+                else if (iDaysToFetch > 0 && drPlanner != null) // != null after update from CallCenter UI
+                {
+                    // With ShowWhenEmpWorks set, the days come from the work periods returned for
+                    // the active employee and the shown resources. A day with several periods is
+                    // listed only once, and listing stops when iDaysToFetch is reached.
+                    if (drPlanner.ShowWhenEmpWorks)
+                    {
+                        GetEmployeeWoorkingDays(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0), ((Employee)OpusGlobal.Instance().ActiveEmployee).ActorID, iDaysToFetch);
+                        if (dsWorkDay != null)
+                        {
+                            if (dsWorkDay.Tables.Contains("WorkPeriod"))
+                            {
+                                foreach (DataRow drWorkPeriod in dsWorkDay.Tables["WorkPeriod"].Rows)
+                                {
+                                    if (vecDays.Count == 0 & movePrevious)
+                                    {
+                                        if (getFromDate.Date < ((DateTime) drWorkPeriod["PeriodStart"]).Date)
+                                        {
+                                            getFromDate = (DateTime)drWorkPeriod["PrePeriodStart"]; 
+                                            if (vecDays.GetIndex(new DateToDisplay(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0))) == -1)
+                                            {
+                                                vecDays.Add(new DateToDisplay(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0)));
+                                            }
+                                        }
+                                    }
+                                    if (vecDays.Count < iDaysToFetch)
+                                    {
+                                        getFromDate = (DateTime) drWorkPeriod["PeriodStart"];
+                                        if (vecDays.GetIndex(new DateToDisplay(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0))) == -1)
+                                        {
+                                            vecDays.Add(new DateToDisplay(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0)));
+                                        }
+                                    }
+                                    workdayFound = true;
+                                }
+                            }
+                        }
+
+
+                        // This fills any shortfall with days in a row. If no work period was
+                        // found, it starts at getFromDate itself. Otherwise it continues from the
+                        // last period day that was taken.
+                        while (vecDays.Count < iDaysToFetch)
+                        {
+                            if(!workdayFound)
+                            {
+                                vecDays.Add(new DateToDisplay(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0)));
+                                workdayFound = true;
+                            }
+
+                            if(vecDays.Count < iDaysToFetch)
+                            {
+                                getFromDate = getFromDate.AddDays(1);
+                                vecDays.Add(new DateToDisplay(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0)));
+                            }
+                        }
+                    }
+                    else
+                    {
+                        while (vecDays.Count < iDaysToFetch)
+                        {
+                            if (drPlanner != null)
+                            {
+                                OpusWeekDay showWeekDay = (OpusWeekDay)drPlanner.ShowWeekDay;
+
+                                // ShowWeekday is a set of weekday flags. A day is listed only when
+                                // its flag is set, and None lists every day. The loop moves
+                                // forward one day each pass, so it ends only if at least one
+                                // weekday flag matches.
+                                if (showWeekDay != OpusWeekDay.None)
+                                {
+                                    OpusWeekDay currentWeekDay = GetWeekDay(getFromDate.DayOfWeek);
+
+                                    if ((showWeekDay & currentWeekDay) == currentWeekDay)
+                                    {
+                                        vecDays.Add(new DateToDisplay(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0)));
+                                    }
+                                    else if (vecDays.Count == 0 & movePrevious)
+                                    {
+                                        while (vecDays.Count < 1)
+                                        {
+                                            getFromDate = getFromDate.AddDays(-1);
+                                            currentWeekDay = GetWeekDay(getFromDate.DayOfWeek);
+
+                                            if ((showWeekDay & currentWeekDay) == currentWeekDay)
+                                            {
+                                                vecDays.Add(new DateToDisplay(new DateTime(getFromDate.Year, getFromDate.Month, getFromDate.Day, 0, 0, 0)));
+                                            }
+                                        }
+                                    }
+                                }
+                                else
+                                {
+                                    vecDays.Add(new DateToDisplay(getFromDate));
+                                }
+                            }
+                            getFromDate = getFromDate.AddDays(1);
+                        }
+                    }
+                }
+                // The load range ends at the last listed day. The cache entry takes the same end,
+                // so the next call knows these days are already present.
+                if (vecDays.Count > 0)
+                {
+                    endDate = vecDays[vecDays.Count - 1].Date;
+                }
+                if (fetchedData != null)
+                {
+                    fetchedData.EndDate = endDate;
+                }
+            }
+            // The first call for an employee registers the range it covers and always counts as a
+            // reload.
+            if (dataLoaded == false)
+            {
+                reload = true;
+                arrBookingsHash.Add(employeeID, new FetchedDataItem(employeeID, DateTime.Now, displayFromDate, endDate));
+            }
+            if (reload == true)
+            {
+                // With the call centre setting CallCenter_AllOrNothing on, bookings, notes, work
+                // periods and blocked times are loaded for the resources without an employee
+                // filter. Otherwise they are loaded for the active employee and employeeList.
+                if (groupSettings[PlannerSettings.CallCenter_AllOrNothing].ValueToBool())
+                {
+                    #region DynamicDB_CallCenter
+                    GetBookingPlannerNoteDynamicCallcenter(displayFromDate, endDate);
+                    GetEmployeeWorkingSchemaCallcenter(displayFromDate, endDate, 0);
+                    GetPreblockCallcenter(displayFromDate, endDate);
+                    #endregion DynamicDB_CallCenter
+                }
+                else
+                {
+                    #region DynamicDB
+                    GetBookingPlannerNoteDynamic(displayFromDate, endDate, employeeID);
+                    GetEmployeeWorkingSchema(displayFromDate, endDate, employeeList, 0);
+                    int NotUsed = ((Employee)OpusGlobal.Instance().ActiveEmployee).ActorID;
+                    GetPreblock(displayFromDate, endDate, NotUsed);
+                    #endregion DynamicDB
+                }
+            }
+            // The return value is true only when data was fetched again. A false result means the
+            // cached range already covered the view.
+            return reload;
+        }
     }
 }

@@ -3,8 +3,16 @@
 // preblock checks that IsTimeSlotFreeForBooking and SearchFreeBlockOneEmployee call, which stand nowhere. They read
 // the WorkPeriod and Preblock tables of 022's GetDataForSearchFreeBooking (PeriodStart/PeriodEnd, Start/End,
 // Employee_ID, Resource_ID, IsBlocking) as UIScheduler.11's booking check reads its Booking table.
+// Also written from the callers (ConvertDataToBookings, CreateBooking, ConvertDataRowToBooking, frmBooking, SchedulerUI):
+// GetBookingCaption, a booking's text from the patient and the planner's show-in-booking settings (frmSchedulerSetting
+// saves which parts show and their order), and GetPatientColour, the colour of the patient's age group.
 using System;
+using System.Collections.Generic;
+using System.Linq;
 using System.Data;
+using System.Drawing;
+using OPUS.Data.Scheduler;
+using OPUS.Main;
 
 namespace OPUS.UI.Scheduler
 {
@@ -185,6 +193,58 @@ namespace OPUS.UI.Scheduler
                 case DayOfWeek.Friday: return OpusWeekDay.Friday;
                 case DayOfWeek.Saturday: return OpusWeekDay.Saturday;
                 default: return OpusWeekDay.Sunday;
+            }
+        }
+
+        /// <summary>
+        /// The booking's caption: the patient's name, and where the planner shows them its patient number, date of
+        /// birth and the responsible employee's number, each at the position the settings give (1 first; equal or
+        /// missing positions keep this order), joined by ", ". A maxLength above 0 cuts the caption to that length.
+        /// </summary>
+        internal string GetBookingCaption(OPUS.Data.Main.Patient patient, string employeeNo, int maxLength)
+        {
+            var parts = new List<KeyValuePair<int, string>>();
+            if (patient != null)
+            {
+                string name = patient.DisplayedName;
+                if (name.Trim() == "")
+                    name = (patient.FirstName + " " + patient.LastName).Trim();
+                parts.Add(new KeyValuePair<int, string>(groupSettings[PlannerSettings.PosName].ValueToInt32(), name));
+                if (groupSettings[PlannerSettings.shwPatientNo].ValueToBool() && patient.CustomerNumber != 0)
+                    parts.Add(new KeyValuePair<int, string>(groupSettings[PlannerSettings.PosPatientNo].ValueToInt32(), patient.CustomerNumber.ToString()));
+                if (groupSettings[PlannerSettings.shwBirthDate].ValueToBool() && patient.BirthDate > DateTime.MinValue)
+                    parts.Add(new KeyValuePair<int, string>(groupSettings[PlannerSettings.PosBirthDate].ValueToInt32(), patient.BirthDate.ToShortDateString()));
+            }
+            if (groupSettings[PlannerSettings.shwEmployeeNo].ValueToBool() && !string.IsNullOrEmpty(employeeNo))
+                parts.Add(new KeyValuePair<int, string>(groupSettings[PlannerSettings.PosEmployeeNo].ValueToInt32(), employeeNo));
+
+            // OrderBy is stable: parts with equal positions keep the order above.
+            string caption = string.Join(", ", parts.OrderBy(part => part.Key).Select(part => part.Value).Where(text => text != "").ToArray());
+            if (maxLength > 0 && caption.Length > maxLength)
+                caption = caption.Substring(0, maxLength);
+            return caption;
+        }
+
+        /// <summary>
+        /// The colour a booking marks its patient with: the age group's colour where the planner shows oral health
+        /// group colours, white for a block (no patient), without the setting or without an age group.
+        /// </summary>
+        internal Color GetPatientColour(bool isBlock, ePatientHealthGroup patientHealthGroup)
+        {
+            if (isBlock || !groupSettings[PlannerSettings.ShowOralHealthGroupColours].ValueToBool())
+                return Color.White;
+            switch (patientHealthGroup)
+            {
+                case ePatientHealthGroup.ChildSlotAge:
+                    return OPUSColours.GetLightColour(OPUSColours.BGColour.Purple);
+                case ePatientHealthGroup.ChildAge:
+                    return OPUSColours.GetLightColour(OPUSColours.BGColour.Yellow);
+                case ePatientHealthGroup.YoungAdult:
+                    return OPUSColours.GetLightColour(OPUSColours.BGColour.Green);
+                case ePatientHealthGroup.OldAge:
+                    return OPUSColours.GetLightColour(OPUSColours.BGColour.Blue);
+                default:
+                    return Color.White;
             }
         }
     }

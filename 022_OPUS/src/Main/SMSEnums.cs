@@ -171,7 +171,21 @@ namespace OPUS.Main
         IN_QUEUE = 512,
         Sending = IN_QUEUE,
         // 056's SendPatientSMS/SendGeneralSMS: a message written by hand in frmSMS, saved to be sent like a scheduled one.
-        Editing = Scheduled
+        Editing = Scheduled,
+        // 055's UIScheduler (the booking's SMS marks) reads another version's states: sent (ok, delivered, handed to
+        // the server), being handed on (to the server, to the mobile operator), failed, failed for good, waiting to
+        // be sent again, and waiting to be sent.
+        Ok = Sent,
+        SMSSent = Sent,
+        SMSDelivered = Sent,
+        SMSDeliveredOK = Sent,
+        SentToServerOK = Sent,
+        SendingToServer = IN_QUEUE,
+        SendToMobileOperator = IN_QUEUE,
+        FailureSendSMSToServer = SendError,
+        FailureToSendSMSNoResend = Failed,
+        WaitingResendOfSMS = Retries,
+        Waiting = Scheduled
     }
 
     /// <summary>
@@ -229,7 +243,17 @@ namespace OPUS.Main
         _NONE = General,
         Wait = 16,
         SMS_Reminder4 = 17,
-        SMS_SetMobile = 18
+        SMS_SetMobile = 18,
+        // 055's UIScheduler (the booking's SMS marks) names the booking messages after another version: the message
+        // sent when the booking is made, the reminder, the confirmation, the thank-you after the visit, the sales
+        // offer and the recall (calling card) message are the types above; paging the patient stands nowhere: new.
+        DentalInvitation = Booking,
+        DentalReminder = Reminder1,
+        DentalConfirmation = BookingConfirmation,
+        ThankYouForVisiting = POST_Booking,
+        ZalroMexSalesOffer = SalesOffer,
+        CallingCard = Recall,
+        Paging = 19
     }
 
     [Serializable]

@@ -315,7 +315,11 @@ namespace OPUS.Main
         Diary_GreyMark = GreyMark,
         Diary_Icons = ShowIcons,
         Diary_ShowPersBookInResource = ShowPersonalBookings,
-        ActivityResetTimeOut = AutomaticallyUpdateSchedulerInterval
+        ActivityResetTimeOut = AutomaticallyUpdateSchedulerInterval,
+        // 055's UIScheduler: the call centre function (load the resources' bookings without an employee filter) and
+        // show the clinic (with the resource) in the booking.
+        CallCenter_AllOrNothing = Callcenterfunction,
+        DisplayPatientBusinessAndResource = DisplayClinicInBooking
     }
 
     [Serializable]

@@ -32,6 +32,8 @@ namespace OPUS.Main
         // menu offers open, move and print; a booking's status before any move) with these words.
         Confirmed = Active,
         Open = Active,
-        normal = Active
+        normal = Active,
+        // 055's UIScheduler: a booking moved by the quick call system (the booking history's MovedQuickCallSystem).
+        MovedQuickCallSystem = MovedQS
     }
 }

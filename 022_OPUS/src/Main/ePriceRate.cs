@@ -11,6 +11,10 @@ namespace OPUS.Main
 		Low = 1,
 		Middle = 2,
 		High = 3,
-		Own = 4
+		Own = 4,
+		// 055's UIScheduler reads the record's price rate letters H, M, L, E: M is the middle rate; the emergency rate
+		// stands in no other form: new (5, the next free value).
+		Medium = Middle,
+		Emergency = 5
 	};
 }

@@ -28,6 +28,9 @@ namespace OPUS.Main
         SchedulerWorkingHours = WorkingHours,
         SchedulerBookings = ScheduleBookings,
         // 056's Appointment Book menu (mnuAppointmentBook1) opens the book itself under this name.
-        TreatmentSheet = Scheduler
+        TreatmentSheet = Scheduler,
+        // 055's SchedulerUI leaves the other providers' bookings out of a group view, which no form of this version
+        // sets: new.
+        Group = 7
     }
 }
