@@ -270,5 +270,121 @@ namespace UIScheduler.Tests
             Assert.Equal(new[] { new DateTime(2026, 12, 16), new DateTime(2026, 12, 18), new DateTime(2026, 12, 21), new DateTime(2026, 12, 23) },
                 new[] { grid.Dates[0].Date, grid.Dates[1].Date, grid.Dates[2].Date, grid.Dates[3].Date });
         }
+
+        // PopulateBookings hands the planner's Booking rows to the facade's ConvertDataToBookings: each row becomes a
+        // booking in its resource's column at its start, as long as its duration, with the caption the planner's
+        // show-in-booking settings make of the patient (here the patient number first, then the name, then the
+        // responsible employee's number).
+        [Fact]
+        public void BookingRowBecomesABookingWithItsTimesAndCaption()
+        {
+            OPUS.UI.Scheduler.UIScheduler facade = NewFacade();
+            var settingRows = new DataTable("Setting");
+            settingRows.Columns.Add("SettingCode", typeof(int));
+            settingRows.Columns.Add("SettingDataType", typeof(string));
+            settingRows.Columns.Add("DefaultValue", typeof(string));
+            settingRows.Columns.Add("SettingValue", typeof(string));
+            var settings = new OPUS.General.GroupSetting();
+            Action<OPUS.Main.PlannerSettings, string, string> set = (code, type, value) =>
+                settings[(int)code] = new OPUS.General.Setting(settingRows.Rows.Add((int)code, type, value, value));
+            set(OPUS.Main.PlannerSettings.PosName, "Int16", "2");
+            set(OPUS.Main.PlannerSettings.shwPatientNo, "Boolean", "True");
+            set(OPUS.Main.PlannerSettings.PosPatientNo, "Int16", "1");
+            set(OPUS.Main.PlannerSettings.shwBirthDate, "Boolean", "False");
+            set(OPUS.Main.PlannerSettings.PosBirthDate, "Int16", "4");
+            set(OPUS.Main.PlannerSettings.shwEmployeeNo, "Boolean", "True");
+            set(OPUS.Main.PlannerSettings.PosEmployeeNo, "Int16", "3");
+            set(OPUS.Main.PlannerSettings.DisplayPatientBusinessAndResource, "Boolean", "False");
+            set(OPUS.Main.PlannerSettings.ShowOralHealthGroupColours, "Boolean", "False");
+            facade.groupSettings = settings;
+            var room = new Resource(3, "Room 1", "Room 1", "Room 1", "");
+            var resources = new Resources();
+            resources.Add("Room 1", room);
+            facade.resources = resources;
+            var resourceList = new DataSet();
+            DataTable resourceTable = resourceList.Tables.Add("Resource");
+            resourceTable.Columns.Add("ResourceID", typeof(int));
+            resourceTable.Columns.Add("ResourceName", typeof(string));
+            resourceTable.Columns.Add("Description", typeof(string));
+            resourceTable.Rows.Add(3, "Room 1", DBNull.Value);
+            SetField(facade, "_dsResourceList", resourceList);
+            // The logged-in employee (the login sets it; its handler's constructor asks the server for the rights).
+            var handler = (OPUS.Global.EmployeeHandler)FormatterServices.GetUninitializedObject(typeof(OPUS.Global.EmployeeHandler));
+            handler.Data = new OPUS.Data.Main.Employee();
+            OPUS.Global.OpusGlobal.Instance().ActiveEmployeeHandler = handler;
+
+            DataSet ds = new DataSet();
+            DataTable booking = ds.Tables.Add("Booking");
+            foreach (string c in new[] { "Description", "Recall_GUID", "RecallBatch_GUID", "BookingCategory_GUID" })
+                booking.Columns.Add(c, typeof(string));
+            foreach (string c in new[] { "BookingID", "Resource_ID", "RespEmployee_ID", "Business_ID", "Customer_ID", "Journal", "Duration", "BookingHistoryNewBookingID",
+                "RegByUser_ID", "Status", "Deleted_ID", "OriginalBookingID", "DeliveryMessageType", "BookingCode", "BookingModel_ID" })
+                booking.Columns.Add(c, typeof(int));
+            foreach (string c in new[] { "Busy", "IsRecurring", "Private", "AllDayEvent", "SetToBeCalled", "Called", "CreatedInWorkScheduleMode", "QuickCallSystem", "ChangeInWeb", "CancelInWeb" })
+                booking.Columns.Add(c, typeof(bool));
+            foreach (string c in new[] { "Start", "RegDate", "AnnouncedDidNotTurnedUp", "PatientHasArrived", "RevDate" })
+                booking.Columns.Add(c, typeof(DateTime));
+            booking.Columns.Add("TS_Booking", typeof(byte[]));
+            booking.Columns.Add("SMSReminder", typeof(object));
+            DataTable patient = ds.Tables.Add("Patient");
+            patient.Columns.Add("ActorID", typeof(int));
+            patient.Columns.Add("ActorType", typeof(int));
+            patient.Columns.Add("DisplayedName", typeof(string));
+            patient.Columns.Add("CustomerNo", typeof(int));
+            patient.Columns.Add("BirthDate", typeof(DateTime));
+            DataTable employee = ds.Tables.Add("Employee");
+            employee.Columns.Add("ActorID", typeof(int));
+            employee.Columns.Add("EmployeeNo", typeof(string));
+            DataTable history = ds.Tables.Add("BookingHistory");
+            history.Columns.Add("NewBooking_ID", typeof(int));
+            history.Columns.Add("Date", typeof(DateTime));
+            history.Columns.Add("Type", typeof(int));
+            DataTable period = ds.Tables.Add("Period");
+            period.Columns.Add("Booking_ID", typeof(int));
+            period.Columns.Add("PeriodID", typeof(int));
+            period.Columns.Add("PeriodStart", typeof(DateTime));
+            period.Columns.Add("PeriodDuration", typeof(int));
+            period.Columns.Add("Employee_ID", typeof(int));
+            period.Columns.Add("Pride", typeof(int));
+            DataTable sms = ds.Tables.Add("SMS");
+            sms.Columns.Add("Booking_ID", typeof(int));
+            DataTable user = ds.Tables.Add("User");
+            user.Columns.Add("UserID", typeof(int));
+            user.Columns.Add("ShortName", typeof(string));
+            DataTable treatment = ds.Tables.Add("lnkBookingTreatment");
+            treatment.Columns.Add("Booking_ID", typeof(int));
+            ds.Relations.Add("Patient", booking.Columns["Customer_ID"], patient.Columns["ActorID"], false);
+            ds.Relations.Add("Employee", booking.Columns["RespEmployee_ID"], employee.Columns["ActorID"], false);
+            ds.Relations.Add("BookingHistory", booking.Columns["BookingID"], history.Columns["NewBooking_ID"], false);
+            ds.Relations.Add("Period", booking.Columns["BookingID"], period.Columns["Booking_ID"], false);
+            ds.Relations.Add("SMS", booking.Columns["BookingID"], sms.Columns["Booking_ID"], false);
+            ds.Relations.Add("User", booking.Columns["RegByUser_ID"], user.Columns["UserID"], false);
+            ds.Relations.Add("lnkBookingTreatment", booking.Columns["BookingID"], treatment.Columns["Booking_ID"], false);
+
+            DateTime start = new DateTime(2026, 12, 15, 9, 30, 0);
+            DataRow row = booking.NewRow();
+            row["BookingID"] = 42; row["Resource_ID"] = 3; row["RespEmployee_ID"] = Employee; row["Customer_ID"] = 77;
+            row["Start"] = start; row["Duration"] = 45; row["Busy"] = true; row["TS_Booking"] = new byte[8];
+            row["BookingHistoryNewBookingID"] = 0; row["RegDate"] = start.AddDays(-7); row["Status"] = 1; row["DeliveryMessageType"] = 0;
+            foreach (string c in new[] { "IsRecurring", "Private", "AllDayEvent", "SetToBeCalled", "Called", "QuickCallSystem", "ChangeInWeb", "CancelInWeb" })
+                row[c] = false;
+            booking.Rows.Add(row);
+            patient.Rows.Add(77, 1, "Kari Nordmann", 1234, new DateTime(1980, 5, 1));
+            employee.Rows.Add(Employee, "E7");
+            period.Rows.Add(42, 1, start, 45, DBNull.Value, DBNull.Value);
+            ds.AcceptChanges();
+
+            var bookings = (TimeSlots)typeof(OPUS.UI.Scheduler.UIScheduler).GetMethod("ConvertDataToBookings", BindingFlags.Instance | BindingFlags.NonPublic)
+                .Invoke(facade, new object[] { ds, null, true, true, true, false, null });
+
+            Assert.Equal(1, bookings.Count);
+            Booking b = (Booking)bookings.GetByID(42);
+            Assert.Equal(start, b.Date);
+            Assert.Equal(45, b.Duration);
+            Assert.Equal(start.AddMinutes(45), b.EndDate);
+            Assert.Same(room, b.Resource);
+            Assert.Equal("1234, Kari Nordmann, E7", b.Caption);
+            Assert.Equal(1, b.Periods.Count);
+        }
     }
 }
