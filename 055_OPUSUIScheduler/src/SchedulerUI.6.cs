@@ -277,5 +277,97 @@ namespace OPUS.UI.Scheduler
 				return false;
 			}
 		}
+
+		private void ChangeNoOfDays(ToolStripButton tbButton)
+		{
+			ToolStripButton tb = null;
+			if(tbButton.Checked == false)//Change
+			{
+				//Uncheck the others
+				foreach (ToolStripItem item in frmScheduler.toolStripDays.Items)
+				{
+					if (item.GetType() == typeof(System.Windows.Forms.ToolStripButton) && item != tbButton)
+					{
+						((System.Windows.Forms.ToolStripButton)item).Checked = false;
+					}
+				}
+				tb = tbButton;
+			}
+			else//Don't allow user to unclick currently selected day choice, just open it again
+			{
+				tb = tbButton;
+			}
+			_workWeek = false;
+            // The resource week view doesn't record its day choice, so the number of days saved on
+            // close stays the one chosen in another view.
+            if(frmScheduler.SchedulerView != eSchedulerView.ResourceWeekView)
+            {
+                _showNoOfDaysButton = tb.Name;
+            }
+            switch(tb.Name)
+			{
+				case "toolStripButton5day":
+					_noOfDaysVisible = 5;
+					break;
+				case "toolStripButtonWeek":
+					_workWeek = true;
+                    // The work week length comes from group settings; Int16.Parse throws if the
+                    // setting isn't numeric.
+                    _noOfDaysVisible = Int16.Parse(objUI.groupSettings[PlannerSettings.WorkWeekDefaultDays].ValueToString());
+					break;
+				case "toolStripButton7day":
+					_noOfDaysVisible = 7;
+					break;
+				case "toolStripButton1day":
+					_noOfDaysVisible = 1;
+					break;
+				case "toolStripButton2day":
+					_noOfDaysVisible = 2;
+					break;
+				case "toolStripButton3day":
+					_noOfDaysVisible = 3;
+					break;
+				case "toolStripButton4day":
+					_noOfDaysVisible = 4;
+					break;
+				case "toolStripButton6day":
+					_noOfDaysVisible = 6;
+					break;
+				case "toolStripButton8day":
+					_noOfDaysVisible = 8;
+					break;
+				case "toolStripButton9day":
+					_noOfDaysVisible = 9;
+					break;
+				case "toolStripButton10day":
+					_noOfDaysVisible = 10;
+					break;
+				case "toolStripButton20day":
+					_noOfDaysVisible = 20;
+					break;
+				case "toolStripButton30day":
+					_noOfDaysVisible = 30;
+					break;
+			}
+			// A work week is tied to its week, so stepping one day back or forward is disabled.
+			if(_workWeek)
+			{
+				frmScheduler.toolStripButtonNextDay.Enabled = false;
+				frmScheduler.toolStripButtonPrevDay.Enabled = false;
+			}
+			else
+			{
+				frmScheduler.toolStripButtonNextDay.Enabled = true;
+				frmScheduler.toolStripButtonPrevDay.Enabled = true;
+			}
+			// The new day count is applied only when there is a selected start cell; the view
+			// reloads from that cell's date.
+			if(_appGrid.SelStartCell.Initialized)
+			{
+				ChangeDate(_appGrid.Columns[_appGrid.SelStartCell.Col].Date,false,false);
+				_appGrid.ResetBlocking();
+				_appGrid.Refresh();
+			}
+		}
 	}
 }

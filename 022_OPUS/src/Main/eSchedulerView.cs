@@ -31,6 +31,8 @@ namespace OPUS.Main
         TreatmentSheet = Scheduler,
         // 055's SchedulerUI leaves the other providers' bookings out of a group view, which no form of this version
         // sets: new.
-        Group = 7
+        Group = 7,
+        // 055's SchedulerUI: the scheduled staff time (a selection opens a new working period), the working-hours view.
+        ResourceWeekView = WorkingHours
     }
 }
