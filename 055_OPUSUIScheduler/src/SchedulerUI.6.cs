@@ -178,5 +178,196 @@ namespace OPUS.UI.Scheduler
 
 
 		#endregion
+
+		private void Form_Closed(object sender, System.EventArgs e)
+		{
+			// The visible hour range, the day choice, the planner and the timeline flag are stored
+			// before closing so the next session opens the same way.
+			_objUI.groupSettings[PlannerSettings.MinRow].Value = _appGrid.MinRow.ToMinutes;
+			_objUI.groupSettings[PlannerSettings.MaxRow].Value = _appGrid.MaxRow.ToMinutes;
+
+			if (_showNoOfDaysButton != null)
+			{
+				_objUI.groupSettings[PlannerSettings.DefaultDays].Value = _showNoOfDaysButton;
+			}
+
+			_objUI.groupSettings[PlannerSettings.LastUsedPlanner].Value = _objUI.plannerID;
+
+			_objUI.groupSettings[PlannerSettings.DisplayTimeLine].Value = _appGrid.DisplayTimeLine;
+			
+			_objUI.SaveSchedulerSettings();
+
+			if (timer != null)
+			{
+				// Unhooks the refresh timer so it doesn't tick against a closed form.
+				timer.Tick -= new EventHandler(RefreshForm);
+			}
+		}
+
+		public bool ShowSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid BookingCategoryGUID)
+		{
+			try
+			{
+				bool found = false;
+				bool _moveableDateFound = false;
+				// Each outer pass checks the visible columns and, if the resource exists in view
+				// but not on that date, moves the view to the date and tries again. The 100 passes
+				// bound the loop if the date never shows up.
+				for (int counter = 0; !found && counter < 100; counter++)
+				{		
+					for (int i = 0; !found && i < _appGrid.Columns.Count; i++)
+					{
+						if (found)
+						{
+							break;
+						}
+
+						Column column = _appGrid.Columns[i];
+						if (column.IsEmployee)
+						{
+							continue;
+						}
+						if (selectedTimeSlot.Resource.ID == column.Resource.ID)
+						{
+							_moveableDateFound = true;
+						}
+						if (TimeSlots.CompareDate(column.Date, selectedTimeSlot.Date))
+						{
+							// A positive resource ID needs a column of that same resource and
+							// scrolls to the slot. Zero or a negative ID accepts the first
+							// non-employee column on that date.
+							if (selectedTimeSlot.Resource.ID > 0)
+							{
+								if (selectedTimeSlot.Resource.ID != column.Resource.ID)
+								{
+									continue;
+								}
+								found = true;
+								selectedTimeSlot.Resource = column.Resource;
+								selectedTimeSlot.Col = column.Col;
+								_appGrid.SearchBooking = new Booking(selectedTimeSlot, PrideString, BookingCategoryGUID);
+								_appGrid.GoToTimeSlot(selectedTimeSlot);
+								_appGrid.Refresh();
+								return true;
+							}
+							found = true;
+							selectedTimeSlot.Resource = column.Resource;
+							selectedTimeSlot.Col = column.Col;
+							_appGrid.SearchBooking = new Booking(selectedTimeSlot, PrideString, BookingCategoryGUID);
+							_appGrid.Refresh();
+							return true;
+						}
+					}
+					// The view is only moved when the slot's resource appears among the visible
+					// columns; otherwise the search gives up at once instead of paging the view.
+					if (!found & _moveableDateFound)
+					{
+						ChangeDate(selectedTimeSlot.Date, false, false);
+					}
+					else
+					{
+						return false;
+					}
+				}
+				return false;
+			}
+			catch (Exception ex)
+			{
+				HandleError(ex);
+				return false;
+			}
+		}
+
+		private void ChangeNoOfDays(ToolStripButton tbButton)
+		{
+			ToolStripButton tb = null;
+			if(tbButton.Checked == false)//Change
+			{
+				//Uncheck the others
+				foreach (ToolStripItem item in frmScheduler.toolStripDays.Items)
+				{
+					if (item.GetType() == typeof(System.Windows.Forms.ToolStripButton) && item != tbButton)
+					{
+						((System.Windows.Forms.ToolStripButton)item).Checked = false;
+					}
+				}
+				tb = tbButton;
+			}
+			else//Don't allow user to unclick currently selected day choice, just open it again
+			{
+				tb = tbButton;
+			}
+			_workWeek = false;
+            // The resource week view doesn't record its day choice, so the number of days saved on
+            // close stays the one chosen in another view.
+            if(frmScheduler.SchedulerView != eSchedulerView.ResourceWeekView)
+            {
+                _showNoOfDaysButton = tb.Name;
+            }
+            switch(tb.Name)
+			{
+				case "toolStripButton5day":
+					_noOfDaysVisible = 5;
+					break;
+				case "toolStripButtonWeek":
+					_workWeek = true;
+                    // The work week length comes from group settings; Int16.Parse throws if the
+                    // setting isn't numeric.
+                    _noOfDaysVisible = Int16.Parse(objUI.groupSettings[PlannerSettings.WorkWeekDefaultDays].ValueToString());
+					break;
+				case "toolStripButton7day":
+					_noOfDaysVisible = 7;
+					break;
+				case "toolStripButton1day":
+					_noOfDaysVisible = 1;
+					break;
+				case "toolStripButton2day":
+					_noOfDaysVisible = 2;
+					break;
+				case "toolStripButton3day":
+					_noOfDaysVisible = 3;
+					break;
+				case "toolStripButton4day":
+					_noOfDaysVisible = 4;
+					break;
+				case "toolStripButton6day":
+					_noOfDaysVisible = 6;
+					break;
+				case "toolStripButton8day":
+					_noOfDaysVisible = 8;
+					break;
+				case "toolStripButton9day":
+					_noOfDaysVisible = 9;
+					break;
+				case "toolStripButton10day":
+					_noOfDaysVisible = 10;
+					break;
+				case "toolStripButton20day":
+					_noOfDaysVisible = 20;
+					break;
+				case "toolStripButton30day":
+					_noOfDaysVisible = 30;
+					break;
+			}
+			// A work week is tied to its week, so stepping one day back or forward is disabled.
+			if(_workWeek)
+			{
+				frmScheduler.toolStripButtonNextDay.Enabled = false;
+				frmScheduler.toolStripButtonPrevDay.Enabled = false;
+			}
+			else
+			{
+				frmScheduler.toolStripButtonNextDay.Enabled = true;
+				frmScheduler.toolStripButtonPrevDay.Enabled = true;
+			}
+			// The new day count is applied only when there is a selected start cell; the view
+			// reloads from that cell's date.
+			if(_appGrid.SelStartCell.Initialized)
+			{
+				ChangeDate(_appGrid.Columns[_appGrid.SelStartCell.Col].Date,false,false);
+				_appGrid.ResetBlocking();
+				_appGrid.Refresh();
+			}
+		}
 	}
 }
