@@ -53,6 +53,7 @@ namespace OPUS.Main
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
+            _objGlobal.DelOpenSendSMS = OpusGlobal_OpenSMS;
             _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
 
@@ -114,6 +115,7 @@ namespace OPUS.Main
             SetUp(this.mnuPrescriptionListsOwn, "mnuPrescriptionListsOwn", "Prescription lists");
             SetUp(this.mnuPrintoutTextsPerBusiness, "mnuPrintoutTextsPerBusiness", "Printout texts");
             SetUp(this.mnuSMSInfo, "mnuSMSInfo", "SMS information");
+            this.mnuSMSInfo.Click += new EventHandler(this.mnuSMSInfo_Click);
             SetUp(this.mnuSMSSetting, "mnuSMSSetting", "SMS settings");
             SetUp(this.mnuSMSMultipleAppointments, "mnuSMSMultipleAppointments", "SMS for multiple appointments");
             SetUp(this.mnuPaymentTerms, "mnuPaymentTerms", "Payment terms");
