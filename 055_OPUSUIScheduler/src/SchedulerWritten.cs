@@ -133,3 +133,15 @@ namespace OPUS.Main
         HL7 = Sms
     }
 }
+
+namespace OPUS.UI.Scheduler
+{
+    // Whether the clinic reached the patient about a missed booking: the CodeX of the booking's Journal row with
+    // Kode 3100 (070's waiting-list SQL reads it as AbsentCodeX), shown by frmWatchList in its PhoneContact column.
+    // The first commit names no values (the cancel dialog that writes them stands nowhere): new.
+    public enum CancelAbsentType
+    {
+        ContactReached = 1,
+        ContactNotReached = 2
+    }
+}

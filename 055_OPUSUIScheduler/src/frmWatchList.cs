@@ -207,7 +207,7 @@ namespace OPUS.UI.Scheduler
             this.gridAppointments.DisplayLayout.Override.RowSelectors = DefaultableBoolean.False;
 
             this.gridAppointments.DisplayLayout.CaptionVisible = DefaultableBoolean.True;
-            this.gridAppointments.Text = Resources.frmWatchList_Appointments;
+            this.gridAppointments.Text = Properties.Resources.frmWatchList_Appointments;
 
             // Stops cboBusiness_SelectedIndexChanged from refilling the employee list while the
             // business combo is loaded and preset. FillCboEmployee is called once explicitly
@@ -332,7 +332,7 @@ namespace OPUS.UI.Scheduler
                 this.SetAddressProtectionOnGhostBookingDataSets();
 
                 this.gridWatchList.DataSource = _ghostBookingDS.Tables["GhostBooking"].DefaultView;
-                this.lblTotalAmount.Text = Resources.frmTreatment_lblNoOf_Text + ": " + _ghostBookingDS.Tables["GhostBooking"].Rows.Count.ToString();
+                this.lblTotalAmount.Text = Properties.Resources.frmTreatment_lblNoOf_Text + ": " + _ghostBookingDS.Tables["GhostBooking"].Rows.Count.ToString();
                 // Child band 1 is never shown. The grid displays only the GhostBooking rows.
                 this.gridWatchList.DisplayLayout.Bands[1].Hidden = true;
 
@@ -372,9 +372,9 @@ namespace OPUS.UI.Scheduler
                         int absentCodeX = int.Parse(rowView["AbsentCodeX"].ToString());
 
                         if (absentCodeX == (int)CancelAbsentType.ContactReached)
-                            rowView["PhoneContact"] = Resources.frmWatchList_ContactReached;
+                            rowView["PhoneContact"] = Properties.Resources.frmWatchList_ContactReached;
                         else if (absentCodeX == (int)CancelAbsentType.ContactNotReached)
-                            rowView["PhoneContact"] = Resources.frmWatchList_ContactNotReached;
+                            rowView["PhoneContact"] = Properties.Resources.frmWatchList_ContactNotReached;
                     }
 
                     if (!string.IsNullOrWhiteSpace(rowView["AbsentCodeY"].ToString()))
@@ -441,11 +441,11 @@ namespace OPUS.UI.Scheduler
 
             System.Windows.Forms.ListViewItem item;
 
-            item = new System.Windows.Forms.ListViewItem(Resources.frmWatchList_cbo_ALL);
+            item = new System.Windows.Forms.ListViewItem(Properties.Resources.frmWatchList_cbo_ALL);
             // The "All" entry carries ID 0 and starts ticked, so by default no template filter is
             // applied.
-            item.Tag = new CboItemOpus(0, Resources.frmWatchList_cbo_ALL);
-            item.ToolTipText = Resources.frmWatchList_cbo_ALL;
+            item.Tag = new CboItemOpus(0, Properties.Resources.frmWatchList_cbo_ALL);
+            item.ToolTipText = Properties.Resources.frmWatchList_cbo_ALL;
 
             chkLstTemplates.Items.Clear();
             chkLstTemplates.Items.Add(item);
@@ -503,7 +503,7 @@ namespace OPUS.UI.Scheduler
                 // InitializeRow.
                 tmpBand.Columns.Add("Choosen", "");
                 tmpBand.Columns["Choosen"].DataType = typeof(bool);
-                tmpBand.Columns["Choosen"].Style = ColumnStyle.CheckBox;
+                tmpBand.Columns["Choosen"].Style = Infragistics.Win.UltraWinGrid.ColumnStyle.CheckBox;
                 tmpBand.Columns.Add("ListType", "");
                 tmpBand.Columns["ListType"].DataType = typeof(string);
                 tmpBand.Columns.Add("ShortNoticeText", "");
@@ -609,8 +609,8 @@ namespace OPUS.UI.Scheduler
 
                 this.ColResize();
 
-                tmpBand.Columns["ListType"].Header.Caption = Resources.frmWatchList_gridType;
-                tmpBand.Columns["ListType"].Header.ToolTipText = Resources.frmWatchList_gridType;
+                tmpBand.Columns["ListType"].Header.Caption = Properties.Resources.frmWatchList_gridType;
+                tmpBand.Columns["ListType"].Header.ToolTipText = Properties.Resources.frmWatchList_gridType;
                 tmpBand.Columns["RegDate"].Header.Caption = General.Properties.Resources.ResText_Date;
                 tmpBand.Columns["RegDate"].Header.ToolTipText = General.Properties.Resources.ResText_Date;
                 tmpBand.Columns["CustomerNo"].Header.Caption = General.Properties.Resources.ResText_PatientNo;
@@ -634,30 +634,30 @@ namespace OPUS.UI.Scheduler
                 tmpBand.Columns["Mobile"].Header.ToolTipText = General.Properties.Resources.ResText_Mobile;
                 tmpBand.Columns["Phones"].Header.Caption = General.Properties.Resources.ResText_Phone;
                 tmpBand.Columns["Phones"].Header.ToolTipText = General.Properties.Resources.ResText_Phone;
-                tmpBand.Columns["EmpRegDisplayedName"].Header.Caption = Resources.frmWatchList_gridAssigned;
-                tmpBand.Columns["EmpRegDisplayedName"].Header.ToolTipText = Resources.frmWatchList_gridAssigned;
-                tmpBand.Columns["EmpDisplayedName"].Header.Caption = Resources.frmWatchList_gridAppointmentTo;
-                tmpBand.Columns["EmpDisplayedName"].Header.ToolTipText = Resources.frmWatchList_gridAppointmentTo;
-                tmpBand.Columns["Priority"].Header.Caption = Resources.frmWatchList_gridPriority;
-                tmpBand.Columns["Priority"].Header.ToolTipText = Resources.frmWatchList_gridPriority;
-                tmpBand.Columns["Difficulty"].Header.ToolTipText = Resources.frmBooking_lblDifficulty_Text;
-                tmpBand.Columns["Difficulty"].Header.Caption = Resources.frmBooking_lblDifficulty_Text;
-                tmpBand.Columns["WaitinglistCategoryName"].Header.Caption = Resources.frmBooking_lblWaitinglistCategory_Text;
-                tmpBand.Columns["WaitinglistCategoryName"].Header.ToolTipText = Resources.frmBooking_lblWaitinglistCategory_Text;
-                tmpBand.Columns["ShortNoticeText"].Header.Caption = Resources.frmWatchList_gridShortNotice;
-                tmpBand.Columns["ShortNoticeText"].Header.ToolTipText = Resources.frmBooking_chkShortNotice_Text;
-                tmpBand.Columns["Duration"].Header.Caption = Resources.ResText_MinutesShort;
-                tmpBand.Columns["Duration"].Header.ToolTipText = Resources.ResText_Minutes;
-                tmpBand.Columns["Notes"].Header.Caption = Resources.frmWatchList_gridNotes;
-                tmpBand.Columns["Notes"].Header.ToolTipText = Resources.frmWatchList_gridNotes;
-                tmpBand.Columns["BookingDate"].Header.Caption = Resources.frmWatchList_BookingDate;
-                tmpBand.Columns["BookingDate"].Header.ToolTipText = Resources.frmWatchList_BookingDate;
-                tmpBand.Columns["AnnouncedDidNotTurnedUp"].Header.Caption = Resources.rptAppointments_arlblAnnounced_Text;
-                tmpBand.Columns["AnnouncedDidNotTurnedUp"].Header.ToolTipText = Resources.rptAppointments_arlblAnnounced_Text;
-                tmpBand.Columns["PhoneContact"].Header.Caption = Resources.frmWatchList_PhoneContact;
-                tmpBand.Columns["TemplateType"].Header.Caption = Resources.frmWatchList_TemplateType;
-                tmpBand.Columns["Description"].Header.Caption = Resources.frmAppointments_gridAppText;
-                tmpBand.Columns["Description"].Header.ToolTipText = Resources.frmAppointments_gridAppText;
+                tmpBand.Columns["EmpRegDisplayedName"].Header.Caption = Properties.Resources.frmWatchList_gridAssigned;
+                tmpBand.Columns["EmpRegDisplayedName"].Header.ToolTipText = Properties.Resources.frmWatchList_gridAssigned;
+                tmpBand.Columns["EmpDisplayedName"].Header.Caption = Properties.Resources.frmWatchList_gridAppointmentTo;
+                tmpBand.Columns["EmpDisplayedName"].Header.ToolTipText = Properties.Resources.frmWatchList_gridAppointmentTo;
+                tmpBand.Columns["Priority"].Header.Caption = Properties.Resources.frmWatchList_gridPriority;
+                tmpBand.Columns["Priority"].Header.ToolTipText = Properties.Resources.frmWatchList_gridPriority;
+                tmpBand.Columns["Difficulty"].Header.ToolTipText = Properties.Resources.frmBooking_lblDifficulty_Text;
+                tmpBand.Columns["Difficulty"].Header.Caption = Properties.Resources.frmBooking_lblDifficulty_Text;
+                tmpBand.Columns["WaitinglistCategoryName"].Header.Caption = Properties.Resources.frmBooking_lblWaitinglistCategory_Text;
+                tmpBand.Columns["WaitinglistCategoryName"].Header.ToolTipText = Properties.Resources.frmBooking_lblWaitinglistCategory_Text;
+                tmpBand.Columns["ShortNoticeText"].Header.Caption = Properties.Resources.frmWatchList_gridShortNotice;
+                tmpBand.Columns["ShortNoticeText"].Header.ToolTipText = Properties.Resources.frmBooking_chkShortNotice_Text;
+                tmpBand.Columns["Duration"].Header.Caption = Properties.Resources.ResText_MinutesShort;
+                tmpBand.Columns["Duration"].Header.ToolTipText = Properties.Resources.ResText_Minutes;
+                tmpBand.Columns["Notes"].Header.Caption = Properties.Resources.frmWatchList_gridNotes;
+                tmpBand.Columns["Notes"].Header.ToolTipText = Properties.Resources.frmWatchList_gridNotes;
+                tmpBand.Columns["BookingDate"].Header.Caption = Properties.Resources.frmWatchList_BookingDate;
+                tmpBand.Columns["BookingDate"].Header.ToolTipText = Properties.Resources.frmWatchList_BookingDate;
+                tmpBand.Columns["AnnouncedDidNotTurnedUp"].Header.Caption = Properties.Resources.rptAppointments_arlblAnnounced_Text;
+                tmpBand.Columns["AnnouncedDidNotTurnedUp"].Header.ToolTipText = Properties.Resources.rptAppointments_arlblAnnounced_Text;
+                tmpBand.Columns["PhoneContact"].Header.Caption = Properties.Resources.frmWatchList_PhoneContact;
+                tmpBand.Columns["TemplateType"].Header.Caption = Properties.Resources.frmWatchList_TemplateType;
+                tmpBand.Columns["Description"].Header.Caption = Properties.Resources.frmAppointments_gridAppText;
+                tmpBand.Columns["Description"].Header.ToolTipText = Properties.Resources.frmAppointments_gridAppText;
 
                 e.Layout.Override.AllowColSizing = Infragistics.Win.UltraWinGrid.AllowColSizing.None;
 
@@ -717,130 +717,6 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        private void GetSelectedCustomers()
-        {
-            if (_listMode == OPUS.Main.eWaitingListMode.prbSelectCustomersView)
-            {
-                OpusGhostList ghostList = new OpusGhostList();
-
-                bool checkPlanTreat = false;
-
-                foreach (Infragistics.Win.UltraWinGrid.UltraGridRow row in this.gridWatchList.Rows)
-                {
-                    // This cast, like the others on "Choosen", assumes every row holds a bool in
-                    // that unbound cell. A null value would throw.
-                    if ((bool)row.Cells["Choosen"].Value == true)
-                    {
-                        eBookingHistoryType bookingHistoryType = eBookingHistoryType.Unknown;
-                        switch (Convert.ToInt16(row.Cells["GhostType"].Value))
-                        {
-                            case (int)eWatchList.Absentee:
-                                bookingHistoryType = eBookingHistoryType.Absentee;
-                                break;
-                            case (int)eWatchList.Canceled:
-                                bookingHistoryType = eBookingHistoryType.CanceledClinic;
-                                break;
-                            case (int)eWatchList.QCS:
-                                checkPlanTreat = true;
-                                bookingHistoryType = eBookingHistoryType.MovedQuickCallSystem;
-                                break;
-                        }
-
-                        // Once a QCS row has been seen, checkPlanTreat stays true. The question is
-                        // then asked again for every later selected row. Answering No leaves the
-                        // method without notifying the scheduler and without closing the form, and
-                        // all selections made so far are discarded.
-                        if (checkPlanTreat)
-                        {
-                            string msg = string.Format("{0}\n{1}\n\n{2}", _resMsgNewAppointment, _resMsgWhenSaving, _resMsgContinue);
-                            DialogResult result = UserMessage.ShowQuestion(this, msg);
-                            this.Refresh();
-                            if (result == DialogResult.No)
-                            {
-                                return;
-                            }
-                        }
-
-                        if (bookingHistoryType == eBookingHistoryType.Absentee ||
-                            bookingHistoryType == eBookingHistoryType.CanceledClinic ||
-                            bookingHistoryType == eBookingHistoryType.CanceledPatient)
-                        {
-                            // Absentee and cancelled rows reuse the history row already stored
-                            // with the ghost booking. Only the ID is passed on, with -1 in the
-                            // fourth argument, and the original date, user, reason and type are
-                            // kept.
-                            DataRow[] rowsGB = _ghostBookingDS.Tables["GhostBooking"].Select("GhostBookingID = " + ((int)row.Cells["GhostBookingID"].Value).ToString());
-
-                            if (rowsGB.Length > 0)
-                            {
-                                DataRow rowGhostBooking = rowsGB[0];
-                                DataRow[] rowsBH = rowGhostBooking.GetChildRows("BookingHistory");
-
-                                if (rowsBH.Length > 0)
-                                {
-                                    DataRow rowBH = rowsBH[0];
-
-                                    string oldReason = "";
-                                    int oldUser = 0;
-
-                                    if (rowBH["Reason"] != DBNull.Value)
-                                        oldReason = rowBH["Reason"].ToString();
-
-                                    if (rowBH["User_ID"] != DBNull.Value)
-                                        oldUser = (int)rowBH["User_ID"];
-
-                                    BookingHistory withSameValues = new BookingHistory(
-                                                        (byte[])rowBH["TS_Booking"],
-                                                        (DateTime)rowBH["Date"],
-                                                        (int)rowBH["BookingHistoryID"],
-                                                        -1,
-                                                        (int)rowBH["OldBooking_ID"],
-                                                        (int)rowBH["OriginalBooking_ID"],
-                                                        oldUser,
-                                                        oldReason,
-                                                        (bool)rowBH["OnPatientsDemand"],
-                                                        (eBookingHistoryType)Convert.ToInt32(rowBH["Type"])
-                                                        );
-                                    ghostList.Add(withSameValues, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
-                                }
-                                else
-                                {
-                                    ghostList.Add(null, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
-                                }
-                            }
-                            else
-                            {
-                                ghostList.Add(null, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
-                            }
-                        }
-                        else if (row.Cells["BookingOriginalID"].Value != DBNull.Value)
-                        {
-                            BookingHistory newBookingHistory = new BookingHistory(
-                                                        (byte[])(row.Cells["TS_Booking"].Value),
-                                                        DateTime.Now,
-                                                        -1,
-                                                        0,
-                                                        (int)row.Cells["OriginalBooking_ID"].Value,
-                                                        (int)row.Cells["BookingOriginalID"].Value,
-                                                        (int)row.Cells["RegByUser_ID"].Value,
-                                                        "",
-                                                        false,
-                                                        bookingHistoryType);
-                            ghostList.Add(newBookingHistory, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
-                        }
-                        else
-                        {
-                            ghostList.Add(null, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
-                        }
-                    }
-                }
-
-                // An empty selection sends nothing, but the form still closes.
-                if (ghostList.Count != 0)
-                    _schedulerUI.GhostListIsSelected(this, new OpusGhostListEventArgs(ghostList));
-                this.Close();
-            }
-        }
 
         private void cmdClose_Click(object sender, System.EventArgs e)
         {
@@ -908,7 +784,7 @@ namespace OPUS.UI.Scheduler
                 // En dataview med alla bokningar som löper under tiden för urvalet
                 System.Data.DataView dv = _ghostBookingDS.Tables["Booking"].DefaultView;
                 // Vad skall väljas, värdet i tabellen "Patient2Booking" på fältet "Status" skall ha värdet "1"
-                dv.RowFilter = "GhostBookingID = " + _ghostBookingID.ToString() + " AND Status = " + ((int)OPUS.Main.BookingStatus.Booked).ToString();
+                dv.RowFilter = "GhostBookingID = " + _ghostBookingID.ToString() + " AND Status = " + ((int)OPUS.Main.eBookingStatus.Booked).ToString();
                 // Och den dataview som då uppstår matas in i datagriden
                 this.gridAppointments.DataSource = dv;
 
@@ -1098,7 +974,7 @@ namespace OPUS.UI.Scheduler
                             // is still reloaded below.
                             if (questionToHide)
                             {
-                                DialogResult userChoice = UserMessage.ShowQuestion(this, Resources.frmWatchList_HideRowsQuestion);
+                                DialogResult userChoice = UserMessage.ShowQuestion(this, Properties.Resources.frmWatchList_HideRowsQuestion);
                                 this.Refresh();
 
                                 if (userChoice == DialogResult.No)
@@ -1178,7 +1054,7 @@ namespace OPUS.UI.Scheduler
                 }
 
                 rptWatchList report = new rptWatchList(dsPrint, "GhostBooking", cols);
-                report.SetHeaders(Resources.frmWatingList_reportHeader_Text, this.cboBusiness.Text, this.cboEmployee.Text, DateTime.Now.ToShortDateString(), this.getWatchListTypeForPrint());
+                report.SetHeaders(Properties.Resources.frmWatingList_reportHeader_Text, this.cboBusiness.Text, this.cboEmployee.Text, DateTime.Now.ToShortDateString(), this.getWatchListTypeForPrint());
 
                 PrintUI.PrintReport(report, PrintType.Preview);
                 this.Cursor = System.Windows.Forms.Cursors.Default;
@@ -1228,11 +1104,6 @@ namespace OPUS.UI.Scheduler
             this.chkQCS.Checked = this.chkAll.Checked;
         }
 
-        private void cmdSelectPatients_Click(object sender, System.EventArgs e)
-        {
-            GetSelectedCustomers();
-        }
-
         #region GhostWaitingList
         private void gridWatchList_InitializeRow(object sender, Infragistics.Win.UltraWinGrid.InitializeRowEventArgs e)
         {
@@ -1242,7 +1113,7 @@ namespace OPUS.UI.Scheduler
                 // text.
                 if ((bool)e.Row.Cells["ShortNotice"].Value == true)
                 {
-                    e.Row.Cells["ShortNoticeText"].Value = Resources.frmBooking_opYes_Text;
+                    e.Row.Cells["ShortNoticeText"].Value = Properties.Resources.frmBooking_opYes_Text;
                 }
                 else
                 {
@@ -1257,19 +1128,19 @@ namespace OPUS.UI.Scheduler
                 switch ((eWatchList)Convert.ToInt16(ghostType))
                 {
                     case eWatchList.Absentee:
-                        ghostTypeStr = Functions.GetLeftText(Resources.frmWatchList_chkAbsentee_Text);
+                        ghostTypeStr = Functions.GetLeftText(Properties.Resources.frmWatchList_chkAbsentee_Text);
                         break;
                     case eWatchList.Canceled:
-                        ghostTypeStr = Functions.GetLeftText(Resources.frmWatchList_chkCancelled_Text);
+                        ghostTypeStr = Functions.GetLeftText(Properties.Resources.frmWatchList_chkCancelled_Text);
                         break;
                     case eWatchList.PlannedTreatment:
-                        ghostTypeStr = Functions.GetLeftText(Resources.frmWatchList_chkPlanned_Text);
+                        ghostTypeStr = Functions.GetLeftText(Properties.Resources.frmWatchList_chkPlanned_Text);
                         break;
                     case eWatchList.QCS:
-                        ghostTypeStr = Functions.GetLeftText(Resources.frmWatchList_chkQCS_Text);
+                        ghostTypeStr = Functions.GetLeftText(Properties.Resources.frmWatchList_chkQCS_Text);
                         break;
                     case eWatchList.Waitinglist:
-                        ghostTypeStr = Functions.GetLeftText(Resources.frmWatchList_chkWaitingList_Text);
+                        ghostTypeStr = Functions.GetLeftText(Properties.Resources.frmWatchList_chkWaitingList_Text);
                         break;
                     default:
                         // Unknown ghost types still get a visible label instead of an empty cell.
@@ -1325,7 +1196,7 @@ namespace OPUS.UI.Scheduler
                 e.Layout.Bands[0].Columns["Start"].Header.Caption = GetString("ResText_Date", "Date", false);
                 e.Layout.Bands[0].Columns["Duration"].Header.Caption = GetString("ResText_MinutesShort", "Min", false);
                 e.Layout.Bands[0].Columns["BookingEmployee"].Header.Caption = GetString("ResText_Employee", "Provider", false);
-                e.Layout.Bands[0].Columns["Description"].Header.Caption = Resources.frmAppointments_gridAppText;
+                e.Layout.Bands[0].Columns["Description"].Header.Caption = Properties.Resources.frmAppointments_gridAppText;
 
                 e.Layout.Override.AllowColSizing = Infragistics.Win.UltraWinGrid.AllowColSizing.None;
                 e.Layout.ViewStyle = Infragistics.Win.UltraWinGrid.ViewStyle.SingleBand;
@@ -1394,53 +1265,53 @@ namespace OPUS.UI.Scheduler
         {
             try
             {
-                this.Text = Resources.frmWatchList_Text;
+                this.Text = Properties.Resources.frmWatchList_Text;
                 this.lblPatient.Text = General.Properties.Resources.ResText_Patient;
                 this.lblBusiness.Text = General.Properties.Resources.ResText_Business;
                 this.lblEmployee.Text = General.Properties.Resources.ResText_Employee;
                 this.chkAll.Text = General.Properties.Resources.ResText_All;
-                this.chkAbsentee.Text = Functions.GetRightText(Resources.frmWatchList_chkAbsentee_Text);
-                this.chkCanceled.Text = Functions.GetRightText(Resources.frmWatchList_chkCancelled_Text);
-                this.chkWaitingList.Text = Functions.GetRightText(Resources.frmWatchList_chkWaitingList_Text);
-                this.chkQCS.Text = Functions.GetRightText(Resources.frmWatchList_chkQCS_Text);
-                this.chkPlanned.Text = Functions.GetRightText(Resources.frmWatchList_chkPlanned_Text);
+                this.chkAbsentee.Text = Functions.GetRightText(Properties.Resources.frmWatchList_chkAbsentee_Text);
+                this.chkCanceled.Text = Functions.GetRightText(Properties.Resources.frmWatchList_chkCancelled_Text);
+                this.chkWaitingList.Text = Functions.GetRightText(Properties.Resources.frmWatchList_chkWaitingList_Text);
+                this.chkQCS.Text = Functions.GetRightText(Properties.Resources.frmWatchList_chkQCS_Text);
+                this.chkPlanned.Text = Functions.GetRightText(Properties.Resources.frmWatchList_chkPlanned_Text);
                 this.cmdClose.Text = General.Properties.Resources.cmdClose_Text;
                 this.toolTip.SetToolTip(this.cmdDelete,  General.Properties.Resources.cmdDelete_Text);
                 this.toolTip.SetToolTip(this.cmdPrint,  General.Properties.Resources.cmdPrint_Text);
-                this.cmdSelectPatients.Text = Resources.frmWatchList_cmdSelectPatients_Text;
+                this.cmdSelectPatients.Text = Properties.Resources.frmWatchList_cmdSelectPatients_Text;
 
                 if (_listMode == OPUS.Main.eWaitingListMode.prbSelectCustomersView)
-                    this.cmdSelectShow.Text = Resources.frmWatchList_cmdShowList;
+                    this.cmdSelectShow.Text = Properties.Resources.frmWatchList_cmdShowList;
                 else
                     this.cmdSelectShow.Text = General.Properties.Resources.ResText_Select;
 
-                this.mnuActivatePatient.Text = Resources.frmWatchList_mnuActivatePatient_Text;
+                this.mnuActivatePatient.Text = Properties.Resources.frmWatchList_mnuActivatePatient_Text;
                 this.mnuDelete.Text = General.Properties.Resources.cmdDelete_Text;
-                this.mnuWriteNote.Text = Resources.frmWatchList_mnuWriteNote_Text;
-                this.mnuDeleteNote.Text = Resources.frmWatchList_mnuDeleteNote_Text;
+                this.mnuWriteNote.Text = Properties.Resources.frmWatchList_mnuWriteNote_Text;
+                this.mnuDeleteNote.Text = Properties.Resources.frmWatchList_mnuDeleteNote_Text;
 
                 _resMsgContinue = General.Properties.Resources.ResText_MsgContinue;
-                _resMsgNewAppointment = Resources.frmWatchList_MsgNewAppointment;
-                _resMsgWhenSaving = Resources.frmWatchList_MsgWhenSaving;
-                _resMsgDelete = Resources.frmWatchList_MsgRemove;
-                _resMsgDeleteNote = Resources.frmWatchList_MsgDeleteNote;
-                _resMsgNoRow = Resources.frmWatchList_MsgNoRow;
+                _resMsgNewAppointment = Properties.Resources.frmWatchList_MsgNewAppointment;
+                _resMsgWhenSaving = Properties.Resources.frmWatchList_MsgWhenSaving;
+                _resMsgDelete = Properties.Resources.frmWatchList_MsgRemove;
+                _resMsgDeleteNote = Properties.Resources.frmWatchList_MsgDeleteNote;
+                _resMsgNoRow = Properties.Resources.frmWatchList_MsgNoRow;
                 // The resource stores line breaks as a literal backslash-n, which is turned into a
                 // real newline here.
-                _resMsgDeletePlannedTreatments = Resources.frmWatchList_MsgDeletePlannedTreatments.Replace("\\n", "\n");
+                _resMsgDeletePlannedTreatments = Properties.Resources.frmWatchList_MsgDeletePlannedTreatments.Replace("\\n", "\n");
 
-                this.chkActive.Text = Resources.frmWaitinglist_chkActive;
-                this.cmdPrintAbsentee.Text = Resources.frmCancelBooking_chkAbsenteeReminder_Text;
+                this.chkActive.Text = Properties.Resources.frmWaitinglist_chkActive;
+                this.cmdPrintAbsentee.Text = Properties.Resources.frmCancelBooking_chkAbsenteeReminder_Text;
 
                 lblListDateTo.Text = General.Properties.Resources.ResText_To;
                 chkListDateTo.Text = General.Properties.Resources.ResText_From;
-                lblPriority.Text = Resources.frmWatchList_gridPriority;
-                lblDifficulty.Text = Resources.frmBooking_lblDifficulty_Text;
-                lblWaitinglistCategory.Text = Resources.frmBooking_lblWaitinglistCategory_Text;
-                chkShortNotice.Text = Resources.frmBooking_chkShortNotice_Text;
-                chkShowHidden.Text = Resources.frmWatchList_ShowHidden;
-                lblPatients.Text = Resources.frmWatchList_Patients + ":";
-                lblTemplateType.Text = Resources.frmWatchList_TemplateType + ":";
+                lblPriority.Text = Properties.Resources.frmWatchList_gridPriority;
+                lblDifficulty.Text = Properties.Resources.frmBooking_lblDifficulty_Text;
+                lblWaitinglistCategory.Text = Properties.Resources.frmBooking_lblWaitinglistCategory_Text;
+                chkShortNotice.Text = Properties.Resources.frmBooking_chkShortNotice_Text;
+                chkShowHidden.Text = Properties.Resources.frmWatchList_ShowHidden;
+                lblPatients.Text = Properties.Resources.frmWatchList_Patients + ":";
+                lblTemplateType.Text = Properties.Resources.frmWatchList_TemplateType + ":";
             }
             catch (Exception ex)
             {
@@ -1450,118 +1321,6 @@ namespace OPUS.UI.Scheduler
         #endregion
 
         #region print absentee
-        private void cmdPrintAbsentee_Click(object sender, EventArgs e)
-        {
-            OpusGlobal _opusGlb = OpusGlobal.Instance();
-
-            if (this.gridWatchList.Rows.Count != 0)
-            {
-                frmChooseAbsenteeLetter frm;
-
-                frm = new frmChooseAbsenteeLetter();
-
-                if (frm.ShowDialog() != DialogResult.OK) return;
-
-                foreach (Infragistics.Win.UltraWinGrid.UltraGridRow row in this.gridWatchList.Rows)
-                {
-                    // Only ticked absentee rows get a letter. Other selected rows are skipped
-                    // without a message.
-                    if ((bool)row.Cells["Choosen"].Value == true && (eWatchList)Convert.ToInt16(row.Cells["GhostType"].Value) == eWatchList.Absentee)
-                    {
-                        // Sorting by PeriodStart makes rowsPeriod[0] the earliest period of the
-                        // ghost booking. A booking without any period is skipped.
-                        DataRow[] rowsPeriod = _ghostBookingDS.Tables["Period"].Select("Booking_ID = " + ((int)row.Cells["GhostBookingID"].Value).ToString(), "PeriodStart");
-
-                        if (rowsPeriod.Length > 0)
-                        {
-                            DataRow rowPeriod = rowsPeriod[0];
-
-                            if (rowPeriod["PeriodStart"] != DBNull.Value)
-                            {
-                                // Get the original booking
-                                DataSet dsBooking = _opusGlb.SchedulerWebService.GetBookingDynamicById(BookingDataSelection.GetBooking | BookingDataSelection.GetProvidedProcedure | BookingDataSelection.GetTreatmentNote, (long)(int)row.Cells["OriginalBooking_ID"].Value);
-
-                                DataRow[] rowArray = dsBooking.Tables["Booking"].Select("BookingID = " + ((int)row.Cells["OriginalBooking_ID"].Value).ToString());
-
-                                DateTime bookingStartDateTime;
-
-                                if (rowArray.Length > 0)
-                                {
-                                    DataRow dr = rowArray[0];
-                                    bookingStartDateTime = (DateTime)dr["Start"];
-                                    // Stamps the original booking as announced today and saves it
-                                    // before the letter is produced, so the absentee column shows
-                                    // the reminder date.
-                                    dr["AnnouncedDidNotTurnedUp"] = DateTime.Today;
-                                    _schedulerUI.SaveBooking(this, null, null, false, false, true, dsBooking, true, true, false, false);
-                                    _schedulerUI.RefreshAppointments(this);
-                                }
-                                else
-                                {
-                                    // If the original booking is no longer returned, the
-                                    // registration date of the entry stands in as the appointment
-                                    // time in the record text.
-                                    bookingStartDateTime = (DateTime)row.Cells["RegDate"].Value;
-                                }
-
-                                // Record customer to be warned to miss an appointment
-                                // ---------------------------------------------------
-
-                                DataRecord rec = new DataRecord();
-                                rec.Code = 3100;
-                                rec.Status = "U"; // Unread
-                                rec.BusinessLicenseID = _opusGlb.ActiveBusiness.BLID;
-                                rec.CustomerID = (int)row.Cells["Actor_ID"].Value;
-                                rec.EmployeeLicenseID = _opusGlb.ActiveEmployee.ELID;
-
-                                string templateName = "";
-                                // Only template letters store the template number and the ghost
-                                // booking on the record. SetAbsenteeColumns later reads this back
-                                // as AbsentCodeY to show the template name.
-                                if (!frm.IsStandard)
-                                {
-                                    templateName = " " + frm.TemplateName;
-                                    rec.CodeY = frm.TemplateNo;
-                                    rec.ReferencedID = (int)row.Cells["GhostBookingID"].Value;
-                                }
-
-                                string recordText = Resources.frmCancelBooking_RecordAbsentee + " " + bookingStartDateTime.ToShortDateString() + " " + bookingStartDateTime.ToShortTimeString() + 
-                                    " - " + Resources.frmCancelBooking_SentAbsenteeReminder + templateName + ": " + DateTime.Today.ToShortDateString();
-                                rec.RecordText = recordText;
-
-                                rec.Invoiced = true;
-                                rec.Amount = 0;
-
-                                // The ID of the new record is handed to the communication form, so
-                                // the sent letter is tied to that record.
-                                int newRecordID = (int)_opusGlb.InsertRecord(this, rec).Tables[0].Rows[0]["ID"];
-
-                                if (frm.IsStandard)
-                                {
-                                    DateTime periodStart = (DateTime)rowPeriod["PeriodStart"];
-                                    int resEmployeeIDForPrint = (int)row.Cells["RespEmployee_ID"].Value;
-                                    int customerIDForPrint = (int)row.Cells["Actor_ID"].Value;
-
-                                    _schedulerUI.PrintAbsenteeLetter(periodStart, resEmployeeIDForPrint, customerIDForPrint);
-                                }
-                                else
-                                {
-                                    int ghostBookingID = (int)row.Cells["GhostBookingID"].Value;
-                                    int customerID = (int)row.Cells["Actor_ID"].Value;
-
-                                    frmCommunicationItem newFrm = new frmCommunicationItem(frm.TemplateGUID, Guid.Empty, customerID, ghostBookingID, newRecordID);
-                                    newFrm.ShowDialog();
-                                }
-                            }
-                        }
-                    }
-                }
-            }
-
-            // The list is reloaded even when the dialog is cancelled and nothing was sent.
-            GetWaitingList();
-        }
-
         private void SetAbsenteePrint()
         {
             // The absentee letter can be printed only when Absentee is the single list type
@@ -1625,7 +1384,7 @@ namespace OPUS.UI.Scheduler
             // Ställ upp paren
             DataSet ds = _schedulerUI.dsWaitinglistCategory;
             chkcboWaitinglistCategory.Items.Clear();
-            chkcboWaitinglistCategory.Items.Add(new CboItemOpus(0, Guid.Empty, Resources.frmWatchList_cbo_ALL));
+            chkcboWaitinglistCategory.Items.Add(new CboItemOpus(0, Guid.Empty, Properties.Resources.frmWatchList_cbo_ALL));
             chkcboWaitinglistCategory.SetItemChecked(0, true);
 
 
@@ -1652,7 +1411,7 @@ namespace OPUS.UI.Scheduler
             chkcboPrio.Items.Clear();
             // Item IDs 0 to 10 equal their positions in the list, which GetFilter relies on. The
             // display text is the priority number itself and goes straight into the IN clause.
-            chkcboPrio.Items.Add(new CboItemOpus(0, Resources.frmWatchList_cbo_ALL));
+            chkcboPrio.Items.Add(new CboItemOpus(0, Properties.Resources.frmWatchList_cbo_ALL));
             chkcboPrio.SetItemChecked(0, true);
             for (int i = 1; i <= 10; i++)
             {
@@ -1667,7 +1426,7 @@ namespace OPUS.UI.Scheduler
             chkcboDifficulty.Items.Clear();
             // Same layout as LoadPriority: IDs 0 to 5 equal their positions, and the display text
             // is the difficulty value used in the filter.
-            chkcboDifficulty.Items.Add(new CboItemOpus(0, Resources.frmWatchList_cbo_ALL));
+            chkcboDifficulty.Items.Add(new CboItemOpus(0, Properties.Resources.frmWatchList_cbo_ALL));
             chkcboDifficulty.SetItemChecked(0, true);
             for (int i = 1; i <= 5; i++)
             {
@@ -1865,7 +1624,8 @@ namespace OPUS.UI.Scheduler
 
             CustomerSearchResult csr = new SearchUI(ActorType.Customer, true, true, "", "", null, null).SearchCustomer();
 
-            if (csr != null && csr.DialogResult == DialogResult.OK)
+            // CustomerSearchResult is a struct (009): never null.
+            if (csr.DialogResult == DialogResult.OK)
             {
                 if (csr.ActorType == ActorType.Customer)
                 {
@@ -2577,7 +2337,6 @@ namespace OPUS.UI.Scheduler
             this.cmdSelectPatients.TabIndex = 248;
             this.cmdSelectPatients.Text = "&Select patients";
             this.cmdSelectPatients.UseVisualStyleBackColor = false;
-            this.cmdSelectPatients.Click += new System.EventHandler(this.cmdSelectPatients_Click);
             // 
             // gridAppointments
             // 
@@ -2616,7 +2375,6 @@ namespace OPUS.UI.Scheduler
             this.cmdPrintAbsentee.TabIndex = 251;
             this.cmdPrintAbsentee.Text = "Print absentee letter";
             this.cmdPrintAbsentee.UseVisualStyleBackColor = false;
-            this.cmdPrintAbsentee.Click += new System.EventHandler(this.cmdPrintAbsentee_Click);
             // 
             // lblPatient
             // 

@@ -1639,7 +1639,8 @@ namespace OPUS.Global
         }
 
 
-        public bool ChangeActiveCustomer(object sender, int actorID, bool activateProvider, bool doNotShowMsgCustomerNotFound, bool v8CustomerChange = false)
+        // 055's frmWatchList calls it without doNotShowMsgCustomerNotFound: the message is shown then.
+        public bool ChangeActiveCustomer(object sender, int actorID, bool activateProvider, bool doNotShowMsgCustomerNotFound = false, bool v8CustomerChange = false)
         {
             return ChangeActiveCustomer(sender, ActorType.None, actorID, activateProvider, doNotShowMsgCustomerNotFound, v8CustomerChange, false);
         }

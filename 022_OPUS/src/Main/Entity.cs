@@ -756,6 +756,8 @@ namespace OPUS.Main
         // 055's appointment grid checks the update right on a booking and on a working hour under these names: the
         // Booking and WorkingHour entities under other names.
         UserInterfaceScheduleBooking = Booking,
-        UserInterfaceScheduleWorkingHour = WorkingHour
+        UserInterfaceScheduleWorkingHour = WorkingHour,
+        // 055's dialogPride ties its provider help buttons to ALL with Permission.NONE: no entity, no check (None).
+        ALL = None
     }
 }

@@ -497,7 +497,9 @@ namespace OPUS.Main
         Apply = Modify,
         ChkNewGraphics = Modify,
         // 055's frmScheduler: the right to send SMS/e-mail reminders, an executing right.
-        SendAccess = Execute
+        SendAccess = Execute,
+        // 055's dialogPride leaves its provider help buttons without a right under NONE (None).
+        NONE = None
     }
 
     [Serializable]

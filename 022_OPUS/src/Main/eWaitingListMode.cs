@@ -10,6 +10,10 @@ namespace OPUS.Main
     {
         None = 0,
         List = 1,
-        SelectList = 2
+        SelectList = 2,
+        // 055's frmWatchList: the view that selects patients from the list (its Select patients button shows), and
+        // the plain list view (the button hides).
+        prbSelectCustomersView = SelectList,
+        prbWaitingListView = List
     }
 }

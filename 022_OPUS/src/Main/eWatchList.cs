@@ -14,6 +14,12 @@ namespace OPUS.Main
 		Cancelled = 3,
 		PlannedTreatment = 4,
 		QuickCallSystem = 5,
-		All = 6
+		All = 6,
+		// 055's frmWatchList names the lists under the short names of another version: the quick call system,
+		// the cancelled list, the waiting list, and (Waitinglist_ALL, every box checked) all lists.
+		QCS = QuickCallSystem,
+		Canceled = Cancelled,
+		Waitinglist = WaitingList,
+		Waitinglist_ALL = All
 	};
 }

@@ -13,6 +13,8 @@ namespace OPUS.Data.Scheduler
         DentalRecord = 8,
         BookingHistory = 16,
         ExecuteOrder = 32,
-        GhostBooking = 64
+        GhostBooking = 64,
+        // 055's frmWatchList fetches everything the waiting-list fetcher can add ("ta fram allt med GetData").
+        GetData = Period | Appointments | Treatment | DentalRecord | BookingHistory | ExecuteOrder
     }
 }
