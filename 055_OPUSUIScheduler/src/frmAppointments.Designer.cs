@@ -79,10 +79,7 @@ namespace OPUS.UI.Scheduler
             this.ultraGrid1.Size = new System.Drawing.Size(817, 489);
             this.ultraGrid1.TabIndex = 236;
             this.ultraGrid1.InitializeLayout += new Infragistics.Win.UltraWinGrid.InitializeLayoutEventHandler(this.ultraGrid1_InitializeLayout);
-            this.ultraGrid1.InitializeRow += new Infragistics.Win.UltraWinGrid.InitializeRowEventHandler(this.ultraGrid1_InitializeRow);
             this.ultraGrid1.AfterSelectChange += new Infragistics.Win.UltraWinGrid.AfterSelectChangeEventHandler(this.ultraGrid1_AfterSelectChange);
-            this.ultraGrid1.MouseDoubleClick += new System.Windows.Forms.MouseEventHandler(this.ultraGrid1_MouseDoubleClick);
-            this.ultraGrid1.MouseDown += new System.Windows.Forms.MouseEventHandler(this.ultraGrid1_MouseDown);
             this.ultraGrid1.Resize += new System.EventHandler(this.ultraGrid1_Resize);
             // 
             // grpListType
@@ -163,7 +160,6 @@ namespace OPUS.UI.Scheduler
             this.cmdPrint.TabIndex = 238;
             this.cmdPrint.Text = "Print";
             this.cmdPrint.UseVisualStyleBackColor = false;
-            this.cmdPrint.Click += new System.EventHandler(this.cmdPrint_Click);
             // 
             // cmdSMS
             // 
@@ -273,7 +269,6 @@ namespace OPUS.UI.Scheduler
             this.cmdPatientPrintout.TabIndex = 248;
             this.cmdPatientPrintout.Text = "Patient printout";
             this.cmdPatientPrintout.UseVisualStyleBackColor = false;
-            this.cmdPatientPrintout.Click += new System.EventHandler(this.cmdPatientPrintout_Click);
             // 
             // cmdSettings
             // 

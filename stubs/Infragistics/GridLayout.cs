@@ -422,8 +422,11 @@ namespace Infragistics.Win.UltraWinGrid
         public int GetExtent(BandOrigin origin) { return GetExtent(); }
         public void PerformAutoResizeColumns(bool visibleRowsOnly, PerformAutoSizeType type) { foreach (UltraGridColumn c in Columns) c.PerformAutoResize(); }
         public void SortedColumnsChanged() { }
-        public object CardSettings { get; } = new object();
+        public CardSettings CardSettings { get; } = new CardSettings();
     }
+
+    // A band's card view settings: the card width that 055's frmAppointments sets.
+    public class CardSettings { public int Width { get; set; } }
 
     public enum BandOrigin { PreRowArea = 0, RowSelector, RowCellArea }
     public class BandHeader { public string Caption { get; set; } public Appearance Appearance { get; set; } = new Appearance(); }

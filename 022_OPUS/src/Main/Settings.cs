@@ -81,7 +81,9 @@ namespace OPUS.Main
         V8SMSAuthenticationMessageLength,
         V8SMSAuthenticationResendSmsCodeTimes,
         frmPaymentViewSettings,
-        frmDentalRecordSettings
+        frmDentalRecordSettings,
+        // 055's frmAppointments keeps its shown columns under this name: FormAppointmentsShownColumns.
+        apps__Columns = FormAppointmentsShownColumns
     }
 
     [Serializable]
