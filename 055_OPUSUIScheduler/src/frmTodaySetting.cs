@@ -60,38 +60,39 @@ namespace OPUS.UI.Scheduler
 			{
 				setting += "1";
 			}
-			addItem(Resources.frmToday_gridTime, setting.Substring(0, 1));
-			addItem(Resources.ResText_MinutesShort, setting.Substring(1, 1));
-			addItem(GetString("ResText_Resource", "Resource", suffix: false), setting.Substring(2, 1));
-			addItem(GetString("ResText_Employee", "Provider", suffix: false), setting.Substring(3, 1));
+			addItem(Properties.Resources.frmToday_gridTime, setting.Substring(0, 1));
+			addItem(Properties.Resources.ResText_MinutesShort, setting.Substring(1, 1));
+			// The third argument (suffix in another version) is frmBase's useCallingAssembly: false reads 067's ResText_* strings.
+			addItem(GetString("ResText_Resource", "Resource", false), setting.Substring(2, 1));
+			addItem(GetString("ResText_Employee", "Provider", false), setting.Substring(3, 1));
 			// The display order differs from the string order: position 23 is listed fourth, right
 			// after position 3.
-			addItem(Resources.frmToday_grid_NextAppointment, setting.Substring(23, 1));
-			addItem(GetString("ResText_CustNo", "Cust No", suffix: false), setting.Substring(4, 1));
-			addItem(GetString("ResText_SSN", "SSN", suffix: false), setting.Substring(5, 1));
-			addItem(GetString("ResText_Patient", "Patient", suffix: false), setting.Substring(6, 1));
-			addItem(Resources.frmAppointments_gridAppText, setting.Substring(7, 1));
-			addItem(GetString("ResText_Home", "Home", suffix: false), setting.Substring(8, 1));
-			addItem(GetString("ResText_Work", "Work", suffix: false), setting.Substring(9, 1));
-			addItem(GetString("ResText_Mobile", "Mobile", suffix: false), setting.Substring(10, 1));
-			addItem(Resources.ResText_Status, setting.Substring(11, 1));
-			addItem(Resources.ResText_Record, setting.Substring(12, 1));
-			addItem(Resources.frmScheduler_mnuColourPride_Text, setting.Substring(13, 1));
+			addItem(Properties.Resources.frmToday_grid_NextAppointment, setting.Substring(23, 1));
+			addItem(GetString("ResText_CustNo", "Cust No", false), setting.Substring(4, 1));
+			addItem(GetString("ResText_SSN", "SSN", false), setting.Substring(5, 1));
+			addItem(GetString("ResText_Patient", "Patient", false), setting.Substring(6, 1));
+			addItem(Properties.Resources.frmAppointments_gridAppText, setting.Substring(7, 1));
+			addItem(GetString("ResText_Home", "Home", false), setting.Substring(8, 1));
+			addItem(GetString("ResText_Work", "Work", false), setting.Substring(9, 1));
+			addItem(GetString("ResText_Mobile", "Mobile", false), setting.Substring(10, 1));
+			addItem(Properties.Resources.ResText_Status, setting.Substring(11, 1));
+			addItem(Properties.Resources.ResText_Record, setting.Substring(12, 1));
+			addItem(Properties.Resources.frmScheduler_mnuColourPride_Text, setting.Substring(13, 1));
 			// SMS reminder columns (positions 14 to 17) are only offered when SMS is fully
 			// enabled; otherwise their flags stay as loaded and are saved back unchanged.
 			if (smsState == SMS_State.fully_enabled)
 			{
-				addItem(Resources.frmToday_grid_reminder1_Text, setting.Substring(14, 1));
-				addItem(Resources.frmToday_grid_reminder2_Text, setting.Substring(15, 1));
-				addItem(Resources.frmToday_grid_reminder3_Text, setting.Substring(16, 1));
-				addItem(Resources.frmToday_grid_postReminder_Text, setting.Substring(17, 1));
+				addItem(Properties.Resources.frmToday_grid_reminder1_Text, setting.Substring(14, 1));
+				addItem(Properties.Resources.frmToday_grid_reminder2_Text, setting.Substring(15, 1));
+				addItem(Properties.Resources.frmToday_grid_reminder3_Text, setting.Substring(16, 1));
+				addItem(Properties.Resources.frmToday_grid_postReminder_Text, setting.Substring(17, 1));
 			}
 			// Position 21 is never listed, so its flag is carried through untouched.
 			if (_opusGlobal.ActiveEmployeeHandler.Orthodontist)
 			{
-				addItem(Resources.frmToday_gridcolXRayDate, setting.Substring(18, 1));
-				addItem(Resources.frmToday_gridcolOPGDate, setting.Substring(19, 1));
-				addItem(Resources.frmToday_gridcolBWDate, setting.Substring(20, 1));
+				addItem(Properties.Resources.frmToday_gridcolXRayDate, setting.Substring(18, 1));
+				addItem(Properties.Resources.frmToday_gridcolOPGDate, setting.Substring(19, 1));
+				addItem(Properties.Resources.frmToday_gridcolBWDate, setting.Substring(20, 1));
 			}
 			if (_opusGlobal.ActiveEmployeeHandler.Orthodontist)
 			{
@@ -126,63 +127,63 @@ namespace OPUS.UI.Scheduler
 				// The item is mapped back to its position by comparing display text, so two
 				// columns with the same localized caption would both resolve to the first match.
 				string text = listShow.Items[e.Index].ToString();
-				if (text == Resources.frmToday_gridTime)
+				if (text == Properties.Resources.frmToday_gridTime)
 				{
 					ToggleSetting(0);
 				}
-				else if (text == Resources.ResText_MinutesShort)
+				else if (text == Properties.Resources.ResText_MinutesShort)
 				{
 					ToggleSetting(1);
 				}
-				else if (text == GetString("ResText_Resource", "Resource", suffix: false))
+				else if (text == GetString("ResText_Resource", "Resource", false))
 				{
 					ToggleSetting(2);
 				}
-				else if (text == GetString("ResText_Employee", "Provider", suffix: false))
+				else if (text == GetString("ResText_Employee", "Provider", false))
 				{
 					ToggleSetting(3);
 				}
-				else if (text == Resources.frmToday_grid_NextAppointment)
+				else if (text == Properties.Resources.frmToday_grid_NextAppointment)
 				{
 					ToggleSetting(23);
 				}
-				else if (text == GetString("ResText_CustNo", "Cust No", suffix: false))
+				else if (text == GetString("ResText_CustNo", "Cust No", false))
 				{
 					ToggleSetting(4);
 				}
-				else if (text == GetString("ResText_SSN", "SSN", suffix: false))
+				else if (text == GetString("ResText_SSN", "SSN", false))
 				{
 					ToggleSetting(5);
 				}
-				else if (text == GetString("ResText_Patient", "Patient", suffix: false))
+				else if (text == GetString("ResText_Patient", "Patient", false))
 				{
 					ToggleSetting(6);
 				}
-				else if (text == Resources.frmAppointments_gridAppText)
+				else if (text == Properties.Resources.frmAppointments_gridAppText)
 				{
 					ToggleSetting(7);
 				}
-				else if (text == GetString("ResText_Home", "Home", suffix: false))
+				else if (text == GetString("ResText_Home", "Home", false))
 				{
 					ToggleSetting(8);
 				}
-				else if (text == GetString("ResText_Work", "Work", suffix: false))
+				else if (text == GetString("ResText_Work", "Work", false))
 				{
 					ToggleSetting(9);
 				}
-				else if (text == GetString("ResText_Mobile", "Mobile", suffix: false))
+				else if (text == GetString("ResText_Mobile", "Mobile", false))
 				{
 					ToggleSetting(10);
 				}
-				else if (text == Resources.ResText_Status)
+				else if (text == Properties.Resources.ResText_Status)
 				{
 					ToggleSetting(11);
 				}
-				else if (text == Resources.ResText_Record)
+				else if (text == Properties.Resources.ResText_Record)
 				{
 					ToggleSetting(12);
 				}
-				else if (text == Resources.frmScheduler_mnuColourPride_Text)
+				else if (text == Properties.Resources.frmScheduler_mnuColourPride_Text)
 				{
 					ToggleSetting(13);
 				}
@@ -190,36 +191,36 @@ namespace OPUS.UI.Scheduler
 				// second position; this relies on captions being distinct.
 				if (smsState == SMS_State.fully_enabled)
 				{
-					if (text == Resources.frmToday_grid_reminder1_Text)
+					if (text == Properties.Resources.frmToday_grid_reminder1_Text)
 					{
 						ToggleSetting(14);
 					}
-					else if (text == Resources.frmToday_grid_reminder2_Text)
+					else if (text == Properties.Resources.frmToday_grid_reminder2_Text)
 					{
 						ToggleSetting(15);
 					}
-					else if (text == Resources.frmToday_grid_reminder3_Text)
+					else if (text == Properties.Resources.frmToday_grid_reminder3_Text)
 					{
 						ToggleSetting(16);
 					}
-					else if (text == Resources.frmToday_grid_postReminder_Text)
+					else if (text == Properties.Resources.frmToday_grid_postReminder_Text)
 					{
 						ToggleSetting(17);
 					}
 				}
 				if (_opusGlobal.ActiveEmployeeHandler.Orthodontist)
 				{
-					if (text == Resources.frmToday_gridcolXRayDate)
+					if (text == Properties.Resources.frmToday_gridcolXRayDate)
 					{
 						ToggleSetting(18);
 						return;
 					}
-					if (text == Resources.frmToday_gridcolOPGDate)
+					if (text == Properties.Resources.frmToday_gridcolOPGDate)
 					{
 						ToggleSetting(19);
 						return;
 					}
-					if (text == Resources.frmToday_gridcolBWDate)
+					if (text == Properties.Resources.frmToday_gridcolBWDate)
 					{
 						ToggleSetting(20);
 						return;

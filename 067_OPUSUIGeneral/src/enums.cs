@@ -195,6 +195,8 @@ namespace OPUS.UI.General
         ThermalPrint,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
+        // 055's frmToday prints today's list after asking the user, or previews it: the same type.
+        PromptUserOrPreview = PrintPreview,
         // 007's modFaktura prints the Finnish gathered invoice (rptFSamling, "kassasamling") with it: the GatheredInvoice type.
         rptFKassasamling = GatheredInvoice,
         // 007's epicrises, Kela forms and NAV forms (and 049's dental examination) print as a plain report with it: the

@@ -536,6 +536,12 @@ namespace OPUS.Global
         /// Before login, the empty GroupSetting's default group code and type are used, not the
         /// groupCode passed in.
         /// </summary>
+        // 055's frmToday asks for its group by name.
+        public GroupSetting GetSettingGroup(SettingGroup group)
+        {
+            return GetSettingGroup((int)group);
+        }
+
         public GroupSetting GetSettingGroup(int groupCode)
         {
             GroupSetting setting = new GroupSetting();

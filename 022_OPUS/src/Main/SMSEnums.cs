@@ -105,7 +105,11 @@ namespace OPUS.Main
         Enabled = Active,
         Blocked = Inactive,
         // 055's frmScheduler enables sending when the SMS service is in full use: the active state.
-        Full = Active
+        Full = Active,
+        // 055's frmToday shows the SMS state of the day's bookings while SMS is on: the active state.
+        On = Active,
+        // 055's frmTodaySetting offers the SMS reminder columns when SMS is fully enabled: the active state.
+        fully_enabled = Active
     }
 
     /// <summary>

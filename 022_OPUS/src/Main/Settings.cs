@@ -303,7 +303,18 @@ namespace OPUS.Main
         AutoRefreshSharedPlanner = UpdateSchedulerWhenActivated,
         // 055's frmScheduler: the planner is a group planner (no personal or schema view). New: no SQL or seed data of
         // the first commit names it.
-        PlannerIsGroupPlanner = 51
+        PlannerIsGroupPlanner = 51,
+        // 055's frmToday and frmTodaySetting keep the shown columns of today's patients (070's setting 36 of group 3000,
+        // "the columns shown in today's patients") under these names.
+        THODA_SETTING = TodaysPatients,
+        TodaysPatientsGridView = TodaysPatients
+    }
+
+    // The setting groups by name (the GroupCode of 070's Setting rows), as 055's frmToday asks for its group.
+    public enum SettingGroup
+    {
+        // The planner's settings (070's OpusDBPredef: group 3000).
+        Scheduler = 3000
     }
 
     [Serializable]

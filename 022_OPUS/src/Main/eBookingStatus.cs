@@ -27,6 +27,10 @@ namespace OPUS.Main
         Booked = Active,
         Deleted = DeletedBySchedular,
         // 055's frmScheduler (cancel a booking) spells it this way.
-        Canceled = Cancelled
+        Canceled = Cancelled,
+        // 055's frmToday: the patient did not come (shown as absentee): Absentee. A booking marked not to be booked
+        // (skipped like a no-show when the list scrolls to the next patient) has no value in the first commit: new.
+        NoShow = Absentee,
+        DontBook = 12
     }
 }
