@@ -2,7 +2,7 @@ using System;
 using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
-using OPUS.BusinessLogic.Subsystems;
+// stands nowhere: using OPUS.BusinessLogic.Subsystems;
 using OPUS.UI.General;
 using OPUS.UI.Scheduler.Properties;
 
@@ -22,7 +22,7 @@ namespace OPUS.UI.Scheduler
         public OpusButton cmdNew;
         public OpusButton cmdDelete;
         // Declarations
-        public OpusColourComboBox cboColour;
+        public SchedulerControl.OpusColourCombo cboColour; // the colour combo (OPUS.UI.General.OpusColourComboBox in another version)
         private OpusLabel lblColour;
         public OpusTextBox txtBookingCategoryName;
         private OpusLabel lblCategoryName;
@@ -78,7 +78,7 @@ namespace OPUS.UI.Scheduler
             Translate();
 
             // The colour list is filled once here; the outside code only selects from it.
-            cboColour.FillColourCombo(false);
+            cboColour.FillColourCombo(); // the other version's combo took a flag here (false); this one's list has no options
         }
 
         /// <summary>
@@ -104,7 +104,7 @@ namespace OPUS.UI.Scheduler
             cmdClose = new OpusButton();
             cmdNew = new OpusButton();
             cmdDelete = new OpusButton();
-            this.cboColour = new OPUS.UI.General.OpusColourComboBox();
+            this.cboColour = new SchedulerControl.OpusColourCombo();
             this.lblColour = new OPUS.UI.General.OpusLabel();
             this.txtBookingCategoryName = new OPUS.UI.General.OpusTextBox();
             this.lblCategoryName = new OPUS.UI.General.OpusLabel();
@@ -384,12 +384,12 @@ namespace OPUS.UI.Scheduler
                 cmdDelete.Text = GetString("cmdDelete_Text", "&Delete", false);
                 // The colon is appended in code, so the resource texts are expected to hold the
                 // bare words.
-                lblColour.Text = Resources.ResText_Colour + ":";
-                lblCategoryName.Text = Resources.frmBookingCategory_lblCategoryName_Text + ":";
-                Text = Resources.ResText_BookingCategory;
+                lblColour.Text = Properties.Resources.ResText_Colour + ":";
+                lblCategoryName.Text = Properties.Resources.frmBookingCategory_lblCategoryName_Text + ":";
+                Text = Properties.Resources.ResText_BookingCategory;
                 // Exceptions are swallowed, so a failed lookup leaves the remaining controls with
                 // their designer texts instead of aborting construction.
-                chkActive.Text = Resources.frmBookingCategory_chkActive_Text;
+                chkActive.Text = Properties.Resources.frmBookingCategory_chkActive_Text;
             }
             catch
             {
