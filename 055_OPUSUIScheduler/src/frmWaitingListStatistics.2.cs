@@ -322,29 +322,29 @@ namespace OPUS.UI.Scheduler
         private void uGridSelection2_InitializeLayout(object sender, InitializeLayoutEventArgs e)
         {
             // Column headers
-            e.Layout.Bands[0].Columns["Type"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection2_Type;
+            e.Layout.Bands[0].Columns["Type"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection2_Type;
 
-            e.Layout.Bands[0].Columns["BirthDate"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection2_BirthDate;
+            e.Layout.Bands[0].Columns["BirthDate"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection2_BirthDate;
 
-            e.Layout.Bands[0].Columns["PersonalNo"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection2_PersonalNo;
+            e.Layout.Bands[0].Columns["PersonalNo"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection2_PersonalNo;
 
-            e.Layout.Bands[0].Columns["Name"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection2_Name;
+            e.Layout.Bands[0].Columns["Name"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection2_Name;
 
-            e.Layout.Bands[0].Columns["Provider"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Provider;
+            e.Layout.Bands[0].Columns["Provider"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Provider;
 
-            e.Layout.Bands[0].Columns["User"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection2_User;
+            e.Layout.Bands[0].Columns["User"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection2_User;
 
-            e.Layout.Bands[0].Columns["Date"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection2_Date;
-            e.Layout.Bands[0].Columns["Date"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2_Date_TT;
+            e.Layout.Bands[0].Columns["Date"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection2_Date;
+            e.Layout.Bands[0].Columns["Date"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2_Date_TT;
 
-            e.Layout.Bands[0].Columns["Duration"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection2_Duration;
-            e.Layout.Bands[0].Columns["Duration"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2_Duration_TT;
+            e.Layout.Bands[0].Columns["Duration"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection2_Duration;
+            e.Layout.Bands[0].Columns["Duration"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2_Duration_TT;
 
-            e.Layout.Bands[0].Columns["DateCanceled"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection2_DateCancelled;
-            e.Layout.Bands[0].Columns["DateCanceled"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2_DateCancelled_TT;
+            e.Layout.Bands[0].Columns["DateCanceled"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection2_DateCancelled;
+            e.Layout.Bands[0].Columns["DateCanceled"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2_DateCancelled_TT;
 
-            e.Layout.Bands[0].Columns["Time"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection2_Time;
-            e.Layout.Bands[0].Columns["Time"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2_Time_TT;
+            e.Layout.Bands[0].Columns["Time"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection2_Time;
+            e.Layout.Bands[0].Columns["Time"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2_Time_TT;
             e.Layout.Bands[0].Columns["Time"].CellAppearance.TextHAlign = HAlign.Right;
 
             // Widths are applied once the layout is initialised, and then again on each resize.
@@ -362,25 +362,25 @@ namespace OPUS.UI.Scheduler
         {
             // Column headers
             e.Layout.Bands[0].Columns["0_19"].Header.Caption = "0-19";
-            e.Layout.Bands[0].Columns["0_19"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
+            e.Layout.Bands[0].Columns["0_19"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
 
             e.Layout.Bands[0].Columns["20_30"].Header.Caption = "20-30";
-            e.Layout.Bands[0].Columns["20_30"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
+            e.Layout.Bands[0].Columns["20_30"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
 
             e.Layout.Bands[0].Columns["31_40"].Header.Caption = "31-40";
-            e.Layout.Bands[0].Columns["31_40"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
+            e.Layout.Bands[0].Columns["31_40"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
 
             e.Layout.Bands[0].Columns["41_50"].Header.Caption = "41-50";
-            e.Layout.Bands[0].Columns["41_50"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
+            e.Layout.Bands[0].Columns["41_50"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
 
             e.Layout.Bands[0].Columns["51_60"].Header.Caption = "51-60";
-            e.Layout.Bands[0].Columns["51_60"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
+            e.Layout.Bands[0].Columns["51_60"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
 
             e.Layout.Bands[0].Columns["61_70"].Header.Caption = "61-70";
-            e.Layout.Bands[0].Columns["61_70"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
+            e.Layout.Bands[0].Columns["61_70"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
 
             e.Layout.Bands[0].Columns["71"].Header.Caption = "71-";
-            e.Layout.Bands[0].Columns["71"].Header.ToolTipText = Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
+            e.Layout.Bands[0].Columns["71"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_uGridSelection2b_Columns_TT;
 
             // Same as grid2: widths are set once the layout exists and recomputed on resize.
             this.ugGridSelection2b_ColResize();
@@ -542,11 +542,11 @@ namespace OPUS.UI.Scheduler
             {
                 // The average is rounded to one decimal. For example, spans of 10.4h and 20.0h
                 // average 15.2.
-                this.lblAverage.Text = Resources.frmWatingListStatistics_lblAverage_Text + " " + Math.Round((sumdur / kount), 1).ToString();
+                this.lblAverage.Text = Properties.Resources.frmWatingListStatistics_lblAverage_Text + " " + Math.Round((sumdur / kount), 1).ToString();
             }
             else
             {
-                this.lblAverage.Text = Resources.frmWatingListStatistics_lblAverage_Text + " 0";
+                this.lblAverage.Text = Properties.Resources.frmWatingListStatistics_lblAverage_Text + " 0";
             }
         }
 

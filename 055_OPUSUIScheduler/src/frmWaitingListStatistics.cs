@@ -224,7 +224,7 @@ namespace OPUS.UI.Scheduler
                 if (fDate > tDate)
                 {
                     //Time period: From date must be less than To date.
-                    UserMessage.ShowWarning(Resources.ResText_FromToDateWarning);
+                    UserMessage.ShowWarning(Properties.Resources.ResText_FromToDateWarning);
                     return;
                 }
             }
@@ -511,33 +511,33 @@ namespace OPUS.UI.Scheduler
         {
             e.Layout.Bands[0].Columns["ProviderID"].Hidden = true;
 
-            e.Layout.Bands[0].Columns["ProviderName"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Provider;
-            e.Layout.Bands[0].Columns["Month1"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Jan;
-            e.Layout.Bands[0].Columns["Month1"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month2"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Feb;
-            e.Layout.Bands[0].Columns["Month2"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month3"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Mars;
-            e.Layout.Bands[0].Columns["Month3"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month4"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Apr;
-            e.Layout.Bands[0].Columns["Month4"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month5"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_May;
-            e.Layout.Bands[0].Columns["Month5"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month6"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_June;
-            e.Layout.Bands[0].Columns["Month6"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month7"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_July;
-            e.Layout.Bands[0].Columns["Month7"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month8"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Aug;
-            e.Layout.Bands[0].Columns["Month8"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month9"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Sep;
-            e.Layout.Bands[0].Columns["Month9"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month10"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Oct;
-            e.Layout.Bands[0].Columns["Month10"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month11"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Nov;
-            e.Layout.Bands[0].Columns["Month11"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Month12"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Dec;
-            e.Layout.Bands[0].Columns["Month12"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
-            e.Layout.Bands[0].Columns["Tot"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Tot;
-            e.Layout.Bands[0].Columns["Tot"].Header.ToolTipText = Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["ProviderName"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Provider;
+            e.Layout.Bands[0].Columns["Month1"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Jan;
+            e.Layout.Bands[0].Columns["Month1"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month2"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Feb;
+            e.Layout.Bands[0].Columns["Month2"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month3"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Mars;
+            e.Layout.Bands[0].Columns["Month3"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month4"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Apr;
+            e.Layout.Bands[0].Columns["Month4"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month5"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_May;
+            e.Layout.Bands[0].Columns["Month5"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month6"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_June;
+            e.Layout.Bands[0].Columns["Month6"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month7"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_July;
+            e.Layout.Bands[0].Columns["Month7"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month8"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Aug;
+            e.Layout.Bands[0].Columns["Month8"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month9"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Sep;
+            e.Layout.Bands[0].Columns["Month9"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month10"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Oct;
+            e.Layout.Bands[0].Columns["Month10"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month11"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Nov;
+            e.Layout.Bands[0].Columns["Month11"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Month12"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Dec;
+            e.Layout.Bands[0].Columns["Month12"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
+            e.Layout.Bands[0].Columns["Tot"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Tot;
+            e.Layout.Bands[0].Columns["Tot"].Header.ToolTipText = Properties.Resources.frmWaitingListStatistics_NoOfPatients_Sum;
 
             // The column is already hidden. Width 0 also keeps it from taking space if a layout
             // unhides it.
@@ -548,19 +548,19 @@ namespace OPUS.UI.Scheduler
 
         private void uGridSelection1b_InitializeLayout(object sender, InitializeLayoutEventArgs e)
         {
-            e.Layout.Bands[0].Columns["Month1"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Jan;
-            e.Layout.Bands[0].Columns["Month2"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Feb;
-            e.Layout.Bands[0].Columns["Month3"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Mars;
-            e.Layout.Bands[0].Columns["Month4"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Apr;
-            e.Layout.Bands[0].Columns["Month5"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_May;
-            e.Layout.Bands[0].Columns["Month6"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_June;
-            e.Layout.Bands[0].Columns["Month7"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_July;
-            e.Layout.Bands[0].Columns["Month8"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Aug;
-            e.Layout.Bands[0].Columns["Month9"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Sep;
-            e.Layout.Bands[0].Columns["Month10"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Oct;
-            e.Layout.Bands[0].Columns["Month11"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Nov;
-            e.Layout.Bands[0].Columns["Month12"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Dec;
-            e.Layout.Bands[0].Columns["Total"].Header.Caption = Resources.frmWaitingListStatistics_uGridSelection1_Tot;
+            e.Layout.Bands[0].Columns["Month1"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Jan;
+            e.Layout.Bands[0].Columns["Month2"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Feb;
+            e.Layout.Bands[0].Columns["Month3"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Mars;
+            e.Layout.Bands[0].Columns["Month4"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Apr;
+            e.Layout.Bands[0].Columns["Month5"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_May;
+            e.Layout.Bands[0].Columns["Month6"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_June;
+            e.Layout.Bands[0].Columns["Month7"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_July;
+            e.Layout.Bands[0].Columns["Month8"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Aug;
+            e.Layout.Bands[0].Columns["Month9"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Sep;
+            e.Layout.Bands[0].Columns["Month10"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Oct;
+            e.Layout.Bands[0].Columns["Month11"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Nov;
+            e.Layout.Bands[0].Columns["Month12"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Dec;
+            e.Layout.Bands[0].Columns["Total"].Header.Caption = Properties.Resources.frmWaitingListStatistics_uGridSelection1_Tot;
 
             uGridSelection1b.DisplayLayout.AutoFitStyle = AutoFitStyle.ResizeAllColumns;
             uGridSelection1b.DisplayLayout.Override.BorderStyleCell = UIElementBorderStyle.Solid;

@@ -241,7 +241,9 @@ namespace OPUS.Main
         // 032's MainActorBaseUI shows OPplicare's patients by age group, and frmPatientSettings names the age-group
         // option for TannhelseSky: one type under two names; no value in the first commit: new.
         OPplicare = 12,
-        TannhelseSky = OPplicare
+        TannhelseSky = OPplicare,
+        // 055's waiting-list statistics shows its age-group choices in Elderix; no value in the first commit: new.
+        Elderix = 13
     }
 
     [Serializable]
