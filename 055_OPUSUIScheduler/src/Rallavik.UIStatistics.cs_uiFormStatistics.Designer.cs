@@ -161,24 +161,24 @@ namespace OPUS.UI.Scheduler
             this.gridStatistics.Columns["ActorID"].Visible = false;
             this.gridStatistics.Columns["ActorID"].Tag = "";
 
-            gridStatistics.OpusCreateColumn("DisplayedName", Resources.frmAppointmentStatistics_colDisplayedName, DataGridViewContentAlignment.MiddleLeft);
+            gridStatistics.OpusCreateColumn("DisplayedName", Properties.Resources.frmAppointmentStatistics_colDisplayedName, DataGridViewContentAlignment.MiddleLeft);
             this.gridStatistics.Columns["DisplayedName"].Width = 150;
             this.gridStatistics.Columns["DisplayedName"].Frozen = true;
             this.gridStatistics.Columns["DisplayedName"].Tag = "";
 
-            gridStatistics.OpusCreateColumn("Workhours", Resources.frmAppointmentStatistics_colWorkhours, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics.OpusCreateColumn("Workhours", Properties.Resources.frmAppointmentStatistics_colWorkhours, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics.Columns["Workhours"].Width = 80;
             this.gridStatistics.Columns["WorkHours"].Tag = "";
 
-            gridStatistics.OpusCreateColumn("PersonalHours", Resources.frmAppointmentStatistics_colPersonalTime, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics.OpusCreateColumn("PersonalHours", Properties.Resources.frmAppointmentStatistics_colPersonalTime, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics.Columns["PersonalHours"].Width = 80;
             this.gridStatistics.Columns["PersonalHours"].Tag = "";
 
-            gridStatistics.OpusCreateColumn("ResourceSingle", Resources.frmAppointmentStatistics_colResource, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics.OpusCreateColumn("ResourceSingle", Properties.Resources.frmAppointmentStatistics_colResource, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics.Columns["ResourceSingle"].Width = 80;
             this.gridStatistics.Columns["ResourceSingle"].Tag = "";
 
-            gridStatistics.OpusCreateColumn("ResourceTotal", Resources.frmAppointmentStatistics_colResourceTot, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics.OpusCreateColumn("ResourceTotal", Properties.Resources.frmAppointmentStatistics_colResourceTot, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics.Columns["ResourceTotal"].Width = 80;
             this.gridStatistics.Columns["ResourceTotal"].Tag = "";
 
@@ -221,126 +221,126 @@ namespace OPUS.UI.Scheduler
             gridStatistics2.OpusCreateColumn("ActorID");
             this.gridStatistics2.Columns["ActorID"].Visible = false;
 
-            gridStatistics2.OpusCreateColumn("DisplayedName", Resources.frmAppointmentStatistics_colDisplayedName, DataGridViewContentAlignment.MiddleLeft);
+            gridStatistics2.OpusCreateColumn("DisplayedName", Properties.Resources.frmAppointmentStatistics_colDisplayedName, DataGridViewContentAlignment.MiddleLeft);
             this.gridStatistics2.Columns["DisplayedName"].Width = 150;
             this.gridStatistics2.Columns["DisplayedName"].Frozen = true;
 
-            gridStatistics2.OpusCreateColumn("FinishedA1", Resources.frmAppointmentStatistics_GroupA1, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics2.OpusCreateColumn("FinishedA1", Properties.Resources.frmAppointmentStatistics_GroupA1, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics2.Columns["FinishedA1"].Width = 80;
 
-            gridStatistics2.OpusCreateColumn("FinishedA2", Resources.frmAppointmentStatistics_GroupA2, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics2.OpusCreateColumn("FinishedA2", Properties.Resources.frmAppointmentStatistics_GroupA2, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics2.Columns["FinishedA2"].Width = 80;
 
-            gridStatistics2.OpusCreateColumn("FinishedB", Resources.frmAppointmentStatistics_GroupB, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics2.OpusCreateColumn("FinishedB", Properties.Resources.frmAppointmentStatistics_GroupB, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics2.Columns["FinishedB"].Width = 80;
 
-            gridStatistics2.OpusCreateColumn("FinishedC1", Resources.frmAppointmentStatistics_GroupC1, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics2.OpusCreateColumn("FinishedC1", Properties.Resources.frmAppointmentStatistics_GroupC1, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics2.Columns["FinishedC1"].Width = 80;
 
-            gridStatistics2.OpusCreateColumn("FinishedC2", Resources.frmAppointmentStatistics_GroupC2, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics2.OpusCreateColumn("FinishedC2", Properties.Resources.frmAppointmentStatistics_GroupC2, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics2.Columns["FinishedC2"].Width = 80;
 
             if (_isNorwayPublicSector)
             {
                 //InitGrid2 adding group C3 added for public sector project.
-                gridStatistics2.OpusCreateColumn("FinishedC3", Resources.frmAppointmentStatistics_GroupC3, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedC3", Properties.Resources.frmAppointmentStatistics_GroupC3, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedC3"].Width = 80;
             }
 
             //InitGrid2 adding group D1 added for public sector project.
             if (_isNorwayPublicSector)
             {
-                gridStatistics2.OpusCreateColumn("FinishedD1", Resources.frmAppointmentStatistics_GroupD1, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedD1", Properties.Resources.frmAppointmentStatistics_GroupD1, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedD1"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedD2", Resources.frmAppointmentStatistics_GroupD2, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedD2", Properties.Resources.frmAppointmentStatistics_GroupD2, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedD2"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedD3", Resources.frmAppointmentStatistics_GroupD3, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedD3", Properties.Resources.frmAppointmentStatistics_GroupD3, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedD3"].Width = 80;
             }
             else
             {
-                gridStatistics2.OpusCreateColumn("FinishedD", Resources.frmAppointmentStatistics_GroupD, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedD", Properties.Resources.frmAppointmentStatistics_GroupD, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedD"].Width = 80;
             }
 
             //InitGrid2 adding group E1 - E9 added for public sector project.
             if (_isNorwayPublicSector)
             {
-                gridStatistics2.OpusCreateColumn("FinishedE1", Resources.frmAppointmentStatistics_GroupE1, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE1", Properties.Resources.frmAppointmentStatistics_GroupE1, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE1"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedE2", Resources.frmAppointmentStatistics_GroupE2, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE2", Properties.Resources.frmAppointmentStatistics_GroupE2, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE2"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedE3", Resources.frmAppointmentStatistics_GroupE3, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE3", Properties.Resources.frmAppointmentStatistics_GroupE3, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE3"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedE4", Resources.frmAppointmentStatistics_GroupE4, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE4", Properties.Resources.frmAppointmentStatistics_GroupE4, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE4"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedE5", Resources.frmAppointmentStatistics_GroupE5, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE5", Properties.Resources.frmAppointmentStatistics_GroupE5, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE5"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedE6", Resources.frmAppointmentStatistics_GroupE6, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE6", Properties.Resources.frmAppointmentStatistics_GroupE6, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE6"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedE7", Resources.frmAppointmentStatistics_GroupE7, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE7", Properties.Resources.frmAppointmentStatistics_GroupE7, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE7"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedE8", Resources.frmAppointmentStatistics_GroupE8, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE8", Properties.Resources.frmAppointmentStatistics_GroupE8, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE8"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedE9", Resources.frmAppointmentStatistics_GroupE9, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE9", Properties.Resources.frmAppointmentStatistics_GroupE9, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE9"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedF", Resources.frmAppointmentStatistics_GroupF, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedF", Properties.Resources.frmAppointmentStatistics_GroupF, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedF"].Width = 80;
                 
                 //InitGrid2 adding group G1 - G5 added for public sector project.
-                gridStatistics2.OpusCreateColumn("FinishedG1", Resources.frmAppointmentStatistics_GroupG1, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedG1", Properties.Resources.frmAppointmentStatistics_GroupG1, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedG1"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedG2", Resources.frmAppointmentStatistics_GroupG2, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedG2", Properties.Resources.frmAppointmentStatistics_GroupG2, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedG2"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedG3", Resources.frmAppointmentStatistics_GroupG3, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedG3", Properties.Resources.frmAppointmentStatistics_GroupG3, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedG3"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedG4", Resources.frmAppointmentStatistics_GroupG4, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedG4", Properties.Resources.frmAppointmentStatistics_GroupG4, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedG4"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedG5", Resources.frmAppointmentStatistics_GroupG5, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedG5", Properties.Resources.frmAppointmentStatistics_GroupG5, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedG5"].Width = 80;
             }
             else
             {
-                gridStatistics2.OpusCreateColumn("FinishedE", Resources.frmAppointmentStatistics_GroupE, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedE", Properties.Resources.frmAppointmentStatistics_GroupE, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedE"].Width = 80;
             }
 
-            gridStatistics2.OpusCreateColumn("SumPriCli", Resources.frmAppointmentStatistics_NumOfFinPriCli, DataGridViewContentAlignment.MiddleRight);
+            gridStatistics2.OpusCreateColumn("SumPriCli", Properties.Resources.frmAppointmentStatistics_NumOfFinPriCli, DataGridViewContentAlignment.MiddleRight);
             this.gridStatistics2.Columns["SumPriCli"].Width = 80;
             this.gridStatistics2.Columns["SumPriCli"].DefaultCellStyle.BackColor = Color.Aqua;
 
             if (_isNorwayPublicSector)
             {
-                gridStatistics2.OpusCreateColumn("FinishedV", Resources.frmAppointmentStatistics_GroupV, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedV", Properties.Resources.frmAppointmentStatistics_GroupV, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedV"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedV2", Resources.frmAppointmentStatistics_GroupV2, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedV2", Properties.Resources.frmAppointmentStatistics_GroupV2, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedV2"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedT1", Resources.frmAppointmentStatistics_GroupT1, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedT1", Properties.Resources.frmAppointmentStatistics_GroupT1, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedT1"].Width = 80;
 
-                gridStatistics2.OpusCreateColumn("FinishedT2", Resources.frmAppointmentStatistics_GroupT2, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedT2", Properties.Resources.frmAppointmentStatistics_GroupT2, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedT2"].Width = 80;
             }
             else
             {
-                gridStatistics2.OpusCreateColumn("FinishedF", Resources.frmAppointmentStatistics_GroupF, DataGridViewContentAlignment.MiddleRight);
+                gridStatistics2.OpusCreateColumn("FinishedF", Properties.Resources.frmAppointmentStatistics_GroupF, DataGridViewContentAlignment.MiddleRight);
                 this.gridStatistics2.Columns["FinishedF"].Width = 80;
             }
         }

@@ -5,7 +5,8 @@ namespace OPUS.UI.Scheduler {
     using OPUS.Data.Scheduler;
     using OPUS.General;
     using OPUS.Global;
-    using OPUS.LangOpus;
+    // stands nowhere: using OPUS.LangOpus;
+    using OPUS.BusinessLogic.Enums; // ActorSelection
     using OPUS.Main;
     using OPUS.UI.General;
     using OPUS.UI.Main;
@@ -34,7 +35,7 @@ namespace OPUS.UI.Scheduler {
                 // The date check runs even in year mode, where the From and To pickers are not
                 // used.
                 if (dtmFrom.Value > dtmTo.Value) {
-                    UserMessage.ShowWarning(Resources.ResText_FromToDateWarning);
+                    UserMessage.ShowWarning(Properties.Resources.ResText_FromToDateWarning);
                 }
                 else {
                     Cursor = Cursors.WaitCursor;
@@ -56,26 +57,26 @@ namespace OPUS.UI.Scheduler {
             DataTable dTable = new DataTable();
             List<OPUS.Main.RowStyle> colorPrintstyle = new List<OPUS.Main.RowStyle>();
             DataSet ds = new DataSet();
-            string companyName = Resources.frmAppointmentStatistics_Text;
+            string companyName = Properties.Resources.frmAppointmentStatistics_Text;
             string nameOfReport = "";
-            string selectionText = string.Format("{0}: {1} ", Resources.frmAppointmentStatistics_Selection, GetSelection());
+            string selectionText = string.Format("{0}: {1} ", Properties.Resources.frmAppointmentStatistics_Selection, GetSelection());
 
             if (tabControl1.SelectedTab == tabResources) {
                 dTable = GetDatainGrid(gridStatistics);
                 colorPrintstyle = GetRowStylesinGrid(gridStatistics);
-                nameOfReport = Resources.frmAppointmentStatistics_tabResources_Text;
+                nameOfReport = Properties.Resources.frmAppointmentStatistics_tabResources_Text;
             }
             else
                 if (tabControl1.SelectedTab == tabFinishTreatment) {
                     dTable = GetDatainGrid(gridStatistics2);
                     colorPrintstyle = GetRowStylesinGrid(gridStatistics2);
-                    nameOfReport = Resources.frmAppointmentStatistics_tabFinished_Text;
+                    nameOfReport = Properties.Resources.frmAppointmentStatistics_tabFinished_Text;
                 }
                 else
                     if (tabControl1.SelectedTab == tabAbsentee) {
                         dTable = GetDatainGrid(gridStatistics3);
                         colorPrintstyle = GetRowStylesinGrid(gridStatistics3);
-                        nameOfReport = Resources.frmAppointmentStatistics_tabAbsentee_Text;
+                        nameOfReport = Properties.Resources.frmAppointmentStatistics_tabAbsentee_Text;
                     }
 
             try {

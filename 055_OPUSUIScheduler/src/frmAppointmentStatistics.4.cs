@@ -14,11 +14,11 @@ using OPUS;
 using OPUS.General;
 
 using OPUS.Main;
-using ctl = OPUS.General.Controls;
+// stands nowhere: using ctl = OPUS.General.Controls;
 
 using OPUS.UI.General;
 
-using OpusGlobal;
+// stands nowhere: using OpusGlobal;
 
 using eBookingStatus = OPUS.Main.eBookingStatus;
 

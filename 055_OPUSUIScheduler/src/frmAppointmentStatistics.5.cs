@@ -16,17 +16,18 @@ using Infragistics.Win.UltraWinGrid.ExcelExport;
 using OPUS.BusinessLogic.Coordinators;
 using OPUS.BusinessLogic.DA;
 using OPUS.BusinessLogic.EventArg.OpenView;
-using OPUS.BusinessLogic.LocalWebService;
-using OPUS.BusinessLogic.SO;
+// stands nowhere: using OPUS.BusinessLogic.LocalWebService;
+// stands nowhere: using OPUS.BusinessLogic.SO;
 using OPUS.Data.Main;
 using OPUS.Data.Scheduler;
-using OPUS.Logging;
+// stands nowhere: using OPUS.Logging;
 using OPUS.Main;
 using OPUS.Original;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Scheduler.Properties;
-using OPUS.WebReference2;
+// stands nowhere: using OPUS.WebReference2;
+using RowStyle = OPUS.Main.RowStyle; // the print row style that .2 names (System.Windows.Forms has one too)
 
 namespace OPUS.UI.Scheduler
 {
@@ -36,33 +37,33 @@ namespace OPUS.UI.Scheduler
         {
             try
             {
-                Text = Resources.frmAppointmentStatistics_Text;
+                Text = Properties.Resources.frmAppointmentStatistics_Text;
 
                 this.btnSelect.Text = OPUS.UI.General.Properties.Resources.cmdChoose_Text;
-                lblSchool.Text = Resources.frmAppointmentStatistics_lblSchool_Text;
+                lblSchool.Text = Properties.Resources.frmAppointmentStatistics_lblSchool_Text;
                 lblMunicipality.Text = OPUS.UI.General.Properties.Resources.ResText_Municipality;
                 optFromTo.Text = OPUS.UI.General.Properties.Resources.ResText_FromTo;
                 optYear.Text = OPUS.UI.General.Properties.Resources.ResText_Year;
                 optAll.Text = OPUS.UI.General.Properties.Resources.ResText_All;
 
-                this.tabResources.Text = Resources.frmAppointmentStatistics_tabResources_Text;
-                this.tabFinishTreatment.Text = Resources.frmAppointmentStatistics_tabFinished_Text;
-                this.chkFinish.Text = Resources.frmAppointmentStatistics_chkFinished_Text;
-                this.chkLunchWithA.Text = Resources.frmAppointmentStatistics_LunchWithGroupA;
-                this.tabAbsentee.Text = Resources.frmAppointmentStatistics_tabAbsentee_Text;
-                this.chkAbsentee.Text = Resources.frmAppointmentStatistics_chkAbsentee_Text;
+                this.tabResources.Text = Properties.Resources.frmAppointmentStatistics_tabResources_Text;
+                this.tabFinishTreatment.Text = Properties.Resources.frmAppointmentStatistics_tabFinished_Text;
+                this.chkFinish.Text = Properties.Resources.frmAppointmentStatistics_chkFinished_Text;
+                this.chkLunchWithA.Text = Properties.Resources.frmAppointmentStatistics_LunchWithGroupA;
+                this.tabAbsentee.Text = Properties.Resources.frmAppointmentStatistics_tabAbsentee_Text;
+                this.chkAbsentee.Text = Properties.Resources.frmAppointmentStatistics_chkAbsentee_Text;
 
 
-                lblCalculations.Text = Resources.frmAppointmentStatistics_lblCalculations + ":";
-                lblDatabase.Text = Resources.frmAppointmentStatistics_lblDataBase + ":";
-                this.chkNoShowActorWithZeroHours.Text = Resources.frmAppointmentStatistics_NotShowEmpWithoutHours;
+                lblCalculations.Text = Properties.Resources.frmAppointmentStatistics_lblCalculations + ":";
+                lblDatabase.Text = Properties.Resources.frmAppointmentStatistics_lblDataBase + ":";
+                this.chkNoShowActorWithZeroHours.Text = Properties.Resources.frmAppointmentStatistics_NotShowEmpWithoutHours;
 
-                grpActor.Text = Resources.frmAppointmentStatistics_ChoseEmpToBeShown;
+                grpActor.Text = Properties.Resources.frmAppointmentStatistics_ChoseEmpToBeShown;
 
                 btnClose.Text = OPUS.UI.General.Properties.Resources.cmdClose_Text;
 
-                lblHome.Text = Resources.frmAppointmentStatistics_lblHome;
-                lblPatientGroup.Text = Resources.frmAppointmentStatistics_lblPatientGroup;
+                lblHome.Text = Properties.Resources.frmAppointmentStatistics_lblHome;
+                lblPatientGroup.Text = Properties.Resources.frmAppointmentStatistics_lblPatientGroup;
 
                 // This runs on every Translate call, so re-translating the form turns the lunch
                 // option back on.
@@ -563,24 +564,6 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        private void cmdAddPatientGroup_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                // Customers with the patient categories licence get the newer category dialog;
-                // everyone else gets frmActorGroup.
-                if (_opusGlobal.HasPatientCategoriesLicence() == true)
-                    ManageCategoriesNew();
-                else
-                {
-                    ManageCategories();
-                }
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
 
         private void ManageCategoriesNew()
         {
@@ -622,73 +605,6 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        private void ManageCategories()
-        {
-            try
-            {
-                List<CboItemOpus> allSelectedCategories = new List<CboItemOpus>();
-                List<int> selectedCategoriesIds = new List<int>();
-                if (lstPatientGroup.Items.Count!=0)
-                {
-                    foreach (CboItemOpus cboItem in lstPatientGroup.Items)
-                    {
-                        allSelectedCategories.Add(cboItem);
-                    }
-                }
-                // Both lists are passed by ref. The dialog fills allSelectedCategories with the
-                // groups to show and selectedCategoriesIds with the IDs to remove.
-                frmActorGroup fActorGroup = new frmActorGroup(ref allSelectedCategories,ref selectedCategoriesIds);
-
-                if (fActorGroup.ShowDialog() == DialogResult.OK)
-                {
-                    // Additions run before removals, so a group that appears in both lists ends up
-                    // removed.
-                    foreach (CboItemOpus aSlCategory in allSelectedCategories)
-                    {
-                        bool isAlreadyInDg = false;
-                        foreach (CboItemOpus cboItem in lstPatientGroup.Items)
-                        {
-                            if (cboItem.ID == aSlCategory.ID)
-                            {
-                                isAlreadyInDg = true;
-                                break;
-                            }
-                        }
-                        if (!isAlreadyInDg)
-                        {
-                            lstPatientGroup.Items.Add(aSlCategory);
-                        }
-                    }
-
-                    foreach (int aSlCategory in selectedCategoriesIds)
-                    {
-                        CboItemOpus cboIndexesToBeRemoved = null;
-                        foreach (CboItemOpus cboItem in lstPatientGroup.Items)
-                        {
-                            if (cboItem.ID == aSlCategory)
-                            {
-                                cboIndexesToBeRemoved = cboItem;
-                                break;
-                            }
-                        }
-                        // Only the first item with a given ID is removed for each ID in the list.
-                        if (cboIndexesToBeRemoved != null)
-                        {
-                            int index = lstPatientGroup.Items.IndexOf(cboIndexesToBeRemoved);
-                            if (index != -1)
-                            {
-                                lstPatientGroup.Items.RemoveAt(index);
-                            }   
-                        }
-                    }
-                }
-                cmdDeletePatientGroup.Enabled = lstPatientGroup.Items.Count > 0;
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
 
         private void cmdDeletePatientGroup_Click(object sender, EventArgs e)
         {

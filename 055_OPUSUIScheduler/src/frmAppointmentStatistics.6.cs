@@ -686,7 +686,6 @@ namespace OPUS.UI.Scheduler
             this.cmdAddPatientGroup.TabIndex = 160;
             this.cmdAddPatientGroup.Text = "+";
             this.cmdAddPatientGroup.Visible = false;
-            this.cmdAddPatientGroup.Click += new System.EventHandler(this.cmdAddPatientGroup_Click);
             // 
             // lblPatientGroup
             // 

@@ -24,7 +24,7 @@ namespace OPUS.UI.Scheduler
         /// </summary>
         private void InitGrid3()
         {
-            string showAbsentee = Resources.frmAppointmentStatistics_Absentee_Text;
+            string showAbsentee = Properties.Resources.frmAppointmentStatistics_Absentee_Text;
 
             gridStatistics3.AutoGenerateColumns = false;
             // Headers are made three times as tall so the longer absentee captions can wrap inside
@@ -38,106 +38,106 @@ namespace OPUS.UI.Scheduler
             gridStatistics3.OpusCreateColumn("ActorID");
             gridStatistics3.Columns["ActorID"].Visible = false;
 
-            gridStatistics3.OpusCreateColumn("DisplayedName", Resources.frmAppointmentStatistics_colDisplayedName, DataGridViewContentAlignment.MiddleLeft);
+            gridStatistics3.OpusCreateColumn("DisplayedName", Properties.Resources.frmAppointmentStatistics_colDisplayedName, DataGridViewContentAlignment.MiddleLeft);
             gridStatistics3.Columns["DisplayedName"].Width = 150;
             // Frozen keeps the name column in view while scrolling across the many group columns.
             gridStatistics3.Columns["DisplayedName"].Frozen = true;
-            gridStatistics3.OpusCreateColumn("GroupA1", Resources.frmAppointmentStatistics_GroupA1);
+            gridStatistics3.OpusCreateColumn("GroupA1", Properties.Resources.frmAppointmentStatistics_GroupA1);
             gridStatistics3.Columns["GroupA1"].Width = 80;
-            gridStatistics3.OpusCreateColumn("AbsenteeGroupA1", showAbsentee + Resources.frmAppointmentStatistics_GroupA1);
+            gridStatistics3.OpusCreateColumn("AbsenteeGroupA1", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupA1);
             gridStatistics3.Columns["AbsenteeGroupA1"].Width = 80;
-            gridStatistics3.OpusCreateColumn("GroupA2", Resources.frmAppointmentStatistics_GroupA2);
+            gridStatistics3.OpusCreateColumn("GroupA2", Properties.Resources.frmAppointmentStatistics_GroupA2);
             gridStatistics3.Columns["GroupA2"].Width = 80;
-            gridStatistics3.OpusCreateColumn("AbsenteeGroupA2", showAbsentee + Resources.frmAppointmentStatistics_GroupA2);
+            gridStatistics3.OpusCreateColumn("AbsenteeGroupA2", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupA2);
             gridStatistics3.Columns["AbsenteeGroupA2"].Width = 80;
-            gridStatistics3.OpusCreateColumn("GroupB", Resources.frmAppointmentStatistics_GroupB);
+            gridStatistics3.OpusCreateColumn("GroupB", Properties.Resources.frmAppointmentStatistics_GroupB);
             gridStatistics3.Columns["GroupB"].Width = 80;
-            gridStatistics3.OpusCreateColumn("AbsenteeGroupB", showAbsentee + Resources.frmAppointmentStatistics_GroupB);
+            gridStatistics3.OpusCreateColumn("AbsenteeGroupB", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupB);
             gridStatistics3.Columns["AbsenteeGroupB"].Width = 80;
-            gridStatistics3.OpusCreateColumn("GroupC1", Resources.frmAppointmentStatistics_GroupC1);
+            gridStatistics3.OpusCreateColumn("GroupC1", Properties.Resources.frmAppointmentStatistics_GroupC1);
             gridStatistics3.Columns["GroupC1"].Width = 80;
-            gridStatistics3.OpusCreateColumn("AbsenteeGroupC1", showAbsentee + Resources.frmAppointmentStatistics_GroupC1);
+            gridStatistics3.OpusCreateColumn("AbsenteeGroupC1", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupC1);
             gridStatistics3.Columns["AbsenteeGroupC1"].Width = 80;
-            gridStatistics3.OpusCreateColumn("GroupC2", Resources.frmAppointmentStatistics_GroupC2);
+            gridStatistics3.OpusCreateColumn("GroupC2", Properties.Resources.frmAppointmentStatistics_GroupC2);
             gridStatistics3.Columns["GroupC2"].Width = 80;
-            gridStatistics3.OpusCreateColumn("AbsenteeGroupC2", showAbsentee + Resources.frmAppointmentStatistics_GroupC2);
+            gridStatistics3.OpusCreateColumn("AbsenteeGroupC2", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupC2);
             gridStatistics3.Columns["AbsenteeGroupC2"].Width = 80;
 
             if (_isNorwayPublicSector)
             {
-                gridStatistics3.OpusCreateColumn("GroupC3", Resources.frmAppointmentStatistics_GroupC3);
+                gridStatistics3.OpusCreateColumn("GroupC3", Properties.Resources.frmAppointmentStatistics_GroupC3);
                 gridStatistics3.Columns["GroupC3"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupC3", showAbsentee + Resources.frmAppointmentStatistics_GroupC3);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupC3", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupC3);
                 gridStatistics3.Columns["AbsenteeGroupC3"].Width = 80;
             }
 
             if (_isNorwayPublicSector)
             {
-                gridStatistics3.OpusCreateColumn("GroupD1", Resources.frmAppointmentStatistics_GroupD1);
+                gridStatistics3.OpusCreateColumn("GroupD1", Properties.Resources.frmAppointmentStatistics_GroupD1);
                 gridStatistics3.Columns["GroupD1"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupD1", showAbsentee + Resources.frmAppointmentStatistics_GroupD1);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupD1", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupD1);
                 gridStatistics3.Columns["AbsenteeGroupD1"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupD2", Resources.frmAppointmentStatistics_GroupD2);
+                gridStatistics3.OpusCreateColumn("GroupD2", Properties.Resources.frmAppointmentStatistics_GroupD2);
                 gridStatistics3.Columns["GroupD2"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupD2", showAbsentee + Resources.frmAppointmentStatistics_GroupD2);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupD2", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupD2);
                 gridStatistics3.Columns["AbsenteeGroupD2"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupD3", Resources.frmAppointmentStatistics_GroupD3);
+                gridStatistics3.OpusCreateColumn("GroupD3", Properties.Resources.frmAppointmentStatistics_GroupD3);
                 gridStatistics3.Columns["GroupD3"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupD3", showAbsentee + Resources.frmAppointmentStatistics_GroupD3);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupD3", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupD3);
                 gridStatistics3.Columns["AbsenteeGroupD3"].Width = 80;
             }
             else
             {
-                gridStatistics3.OpusCreateColumn("GroupD", Resources.frmAppointmentStatistics_GroupD);
+                gridStatistics3.OpusCreateColumn("GroupD", Properties.Resources.frmAppointmentStatistics_GroupD);
                 gridStatistics3.Columns["GroupD"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupD", showAbsentee + Resources.frmAppointmentStatistics_GroupD);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupD", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupD);
                 gridStatistics3.Columns["AbsenteeGroupD"].Width = 80;
             }
 
             if (_isNorwayPublicSector)
             {
-                gridStatistics3.OpusCreateColumn("GroupE1", Resources.frmAppointmentStatistics_GroupE1);
+                gridStatistics3.OpusCreateColumn("GroupE1", Properties.Resources.frmAppointmentStatistics_GroupE1);
                 gridStatistics3.Columns["GroupE1"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE1", showAbsentee + Resources.frmAppointmentStatistics_GroupE1);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE1", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE1);
                 gridStatistics3.Columns["AbsenteeGroupE1"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupE2", Resources.frmAppointmentStatistics_GroupE2);
+                gridStatistics3.OpusCreateColumn("GroupE2", Properties.Resources.frmAppointmentStatistics_GroupE2);
                 gridStatistics3.Columns["GroupE2"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE2", showAbsentee + Resources.frmAppointmentStatistics_GroupE2);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE2", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE2);
                 gridStatistics3.Columns["AbsenteeGroupE2"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupE3", Resources.frmAppointmentStatistics_GroupE3);
+                gridStatistics3.OpusCreateColumn("GroupE3", Properties.Resources.frmAppointmentStatistics_GroupE3);
                 gridStatistics3.Columns["GroupE3"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE3", showAbsentee + Resources.frmAppointmentStatistics_GroupE3);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE3", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE3);
                 gridStatistics3.Columns["AbsenteeGroupE3"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupE4", Resources.frmAppointmentStatistics_GroupE4);
+                gridStatistics3.OpusCreateColumn("GroupE4", Properties.Resources.frmAppointmentStatistics_GroupE4);
                 gridStatistics3.Columns["GroupE4"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE4", showAbsentee + Resources.frmAppointmentStatistics_GroupE4);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE4", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE4);
                 gridStatistics3.Columns["AbsenteeGroupE4"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupE5", Resources.frmAppointmentStatistics_GroupE5);
+                gridStatistics3.OpusCreateColumn("GroupE5", Properties.Resources.frmAppointmentStatistics_GroupE5);
                 gridStatistics3.Columns["GroupE5"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE5", showAbsentee + Resources.frmAppointmentStatistics_GroupE5);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE5", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE5);
                 gridStatistics3.Columns["AbsenteeGroupE5"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupE6", Resources.frmAppointmentStatistics_GroupE6);
+                gridStatistics3.OpusCreateColumn("GroupE6", Properties.Resources.frmAppointmentStatistics_GroupE6);
                 gridStatistics3.Columns["GroupE6"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE6", showAbsentee + Resources.frmAppointmentStatistics_GroupE6);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE6", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE6);
                 gridStatistics3.Columns["AbsenteeGroupE6"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupE7", Resources.frmAppointmentStatistics_GroupE7);
+                gridStatistics3.OpusCreateColumn("GroupE7", Properties.Resources.frmAppointmentStatistics_GroupE7);
                 gridStatistics3.Columns["GroupE7"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE7", showAbsentee + Resources.frmAppointmentStatistics_GroupE7);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE7", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE7);
                 gridStatistics3.Columns["AbsenteeGroupE7"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupE8", Resources.frmAppointmentStatistics_GroupE8);
+                gridStatistics3.OpusCreateColumn("GroupE8", Properties.Resources.frmAppointmentStatistics_GroupE8);
                 gridStatistics3.Columns["GroupE8"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE8", showAbsentee + Resources.frmAppointmentStatistics_GroupE8);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE8", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE8);
                 gridStatistics3.Columns["AbsenteeGroupE8"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupE9", Resources.frmAppointmentStatistics_GroupE9);
+                gridStatistics3.OpusCreateColumn("GroupE9", Properties.Resources.frmAppointmentStatistics_GroupE9);
                 gridStatistics3.Columns["GroupE9"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE9", showAbsentee + Resources.frmAppointmentStatistics_GroupE9);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE9", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE9);
                 gridStatistics3.Columns["AbsenteeGroupE9"].Width = 80;
             }
             else
             {
-                gridStatistics3.OpusCreateColumn("GroupE", Resources.frmAppointmentStatistics_GroupE);
+                gridStatistics3.OpusCreateColumn("GroupE", Properties.Resources.frmAppointmentStatistics_GroupE);
                 gridStatistics3.Columns["GroupE"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupE", showAbsentee + Resources.frmAppointmentStatistics_GroupE);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupE", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupE);
                 gridStatistics3.Columns["AbsenteeGroupE"].Width = 80;
             }
 
@@ -145,65 +145,65 @@ namespace OPUS.UI.Scheduler
             // other layout it comes after them, so column order differs between the two setups.
             if (_isNorwayPublicSector)
             {
-                gridStatistics3.OpusCreateColumn("GroupF", Resources.frmAppointmentStatistics_GroupF);
+                gridStatistics3.OpusCreateColumn("GroupF", Properties.Resources.frmAppointmentStatistics_GroupF);
                 gridStatistics3.Columns["GroupF"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupF", showAbsentee + Resources.frmAppointmentStatistics_GroupF);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupF", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupF);
                 gridStatistics3.Columns["AbsenteeGroupF"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupG1", Resources.frmAppointmentStatistics_GroupG1);
+                gridStatistics3.OpusCreateColumn("GroupG1", Properties.Resources.frmAppointmentStatistics_GroupG1);
                 gridStatistics3.Columns["GroupG1"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupG1", showAbsentee + Resources.frmAppointmentStatistics_GroupG1);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupG1", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupG1);
                 gridStatistics3.Columns["AbsenteeGroupG1"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupG2", Resources.frmAppointmentStatistics_GroupG2);
+                gridStatistics3.OpusCreateColumn("GroupG2", Properties.Resources.frmAppointmentStatistics_GroupG2);
                 gridStatistics3.Columns["GroupG2"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupG2", showAbsentee + Resources.frmAppointmentStatistics_GroupG2);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupG2", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupG2);
                 gridStatistics3.Columns["AbsenteeGroupG2"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupG3", Resources.frmAppointmentStatistics_GroupG3);
+                gridStatistics3.OpusCreateColumn("GroupG3", Properties.Resources.frmAppointmentStatistics_GroupG3);
                 gridStatistics3.Columns["GroupG3"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupG3", showAbsentee + Resources.frmAppointmentStatistics_GroupG3);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupG3", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupG3);
                 gridStatistics3.Columns["AbsenteeGroupG3"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupG4", Resources.frmAppointmentStatistics_GroupG4);
+                gridStatistics3.OpusCreateColumn("GroupG4", Properties.Resources.frmAppointmentStatistics_GroupG4);
                 gridStatistics3.Columns["GroupG4"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupG4", showAbsentee + Resources.frmAppointmentStatistics_GroupG4);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupG4", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupG4);
                 gridStatistics3.Columns["AbsenteeGroupG4"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupG5", Resources.frmAppointmentStatistics_GroupG5);
+                gridStatistics3.OpusCreateColumn("GroupG5", Properties.Resources.frmAppointmentStatistics_GroupG5);
                 gridStatistics3.Columns["GroupG5"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupG5", showAbsentee + Resources.frmAppointmentStatistics_GroupG5);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupG5", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupG5);
                 gridStatistics3.Columns["AbsenteeGroupG5"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupT1", Resources.frmAppointmentStatistics_GroupT1);
+                gridStatistics3.OpusCreateColumn("GroupT1", Properties.Resources.frmAppointmentStatistics_GroupT1);
                 gridStatistics3.Columns["GroupT1"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupT1", showAbsentee + Resources.frmAppointmentStatistics_GroupT1);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupT1", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupT1);
                 gridStatistics3.Columns["AbsenteeGroupT1"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupT2", Resources.frmAppointmentStatistics_GroupT2);
+                gridStatistics3.OpusCreateColumn("GroupT2", Properties.Resources.frmAppointmentStatistics_GroupT2);
                 gridStatistics3.Columns["GroupT2"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupT2", showAbsentee + Resources.frmAppointmentStatistics_GroupT2);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupT2", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupT2);
                 gridStatistics3.Columns["AbsenteeGroupT2"].Width = 80;
 
             }
 
             // The two sum columns are tinted aqua to set them apart from the group columns.
-            gridStatistics3.OpusCreateColumn("SumPriCli", Resources.frmAppointmentStatistics_SumPriCli);
+            gridStatistics3.OpusCreateColumn("SumPriCli", Properties.Resources.frmAppointmentStatistics_SumPriCli);
             gridStatistics3.Columns["SumPriCli"].Width = 80;
             gridStatistics3.Columns["SumPriCli"].DefaultCellStyle.BackColor = Color.Aqua;
-            gridStatistics3.OpusCreateColumn("SumPriCliNoMeet", Resources.frmAppointmentStatistics_SumPriCliNotMet);
+            gridStatistics3.OpusCreateColumn("SumPriCliNoMeet", Properties.Resources.frmAppointmentStatistics_SumPriCliNotMet);
             gridStatistics3.Columns["SumPriCliNoMeet"].Width = 80;
             gridStatistics3.Columns["SumPriCliNoMeet"].DefaultCellStyle.BackColor = Color.Aqua;
 
             if (_isNorwayPublicSector)
             {
-                gridStatistics3.OpusCreateColumn("GroupV", Resources.frmAppointmentStatistics_GroupV);
+                gridStatistics3.OpusCreateColumn("GroupV", Properties.Resources.frmAppointmentStatistics_GroupV);
                 gridStatistics3.Columns["GroupV"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupV", showAbsentee + Resources.frmAppointmentStatistics_GroupV);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupV", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupV);
                 gridStatistics3.Columns["AbsenteeGroupV"].Width = 80;
-                gridStatistics3.OpusCreateColumn("GroupV2", Resources.frmAppointmentStatistics_GroupV2);
+                gridStatistics3.OpusCreateColumn("GroupV2", Properties.Resources.frmAppointmentStatistics_GroupV2);
                 gridStatistics3.Columns["GroupV2"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupV2", showAbsentee + Resources.frmAppointmentStatistics_GroupV2);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupV2", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupV2);
                 gridStatistics3.Columns["AbsenteeGroupV2"].Width = 80;
             }
             else
             {
-                gridStatistics3.OpusCreateColumn("GroupF", Resources.frmAppointmentStatistics_GroupF);
+                gridStatistics3.OpusCreateColumn("GroupF", Properties.Resources.frmAppointmentStatistics_GroupF);
                 gridStatistics3.Columns["GroupF"].Width = 80;
-                gridStatistics3.OpusCreateColumn("AbsenteeGroupF", showAbsentee + Resources.frmAppointmentStatistics_GroupF);
+                gridStatistics3.OpusCreateColumn("AbsenteeGroupF", showAbsentee + Properties.Resources.frmAppointmentStatistics_GroupF);
                 gridStatistics3.Columns["AbsenteeGroupF"].Width = 80;
             }
 
@@ -362,7 +362,7 @@ namespace OPUS.UI.Scheduler
             foreach (Control Ctrl in tabControl1.SelectedTab.Controls)
             {
                 if (Ctrl is DataGridView)
-                    ExportGridtoTabSeparated((DataGridView)Ctrl, Resources.frmAppointmentStatistics_Text + " - " + tabControl1.SelectedTab.Text + " - " + DateTime.Now.ToShortDateString(), myFilePath);
+                    ExportGridtoTabSeparated((DataGridView)Ctrl, Properties.Resources.frmAppointmentStatistics_Text + " - " + tabControl1.SelectedTab.Text + " - " + DateTime.Now.ToShortDateString(), myFilePath);
             }
         }
 

@@ -203,7 +203,9 @@ namespace OPUS.UI.General
         // Standard profile (7000) that every other report uses.
         Report = Standard,
 		// 055's frmScheduler prints the appointment card under this name.
-		AppointmentCard = AppmtCard
+		AppointmentCard = AppmtCard,
+		// 055's appointment statistics prints its grid with the plain report profile (Standard), chosen without asking.
+		Automatic = Standard
 	}
 
 	/// <summary>

@@ -31,6 +31,9 @@ namespace OPUS.Main
         // 055's frmToday: the patient did not come (shown as absentee): Absentee. A booking marked not to be booked
         // (skipped like a no-show when the list scrolls to the next patient) has no value in the first commit: new.
         NoShow = Absentee,
-        DontBook = 12
+        DontBook = 12,
+        // 055's appointment statistics counts the hours of kept (Confirmed: the booking in force) and missed bookings.
+        Confirmed = Active,
+        Absent = Absentee
     }
 }

@@ -8,6 +8,8 @@ namespace OPUS.BusinessLogic.Enums
         Business = 2,
         All = 3,
         Enterprise = 4,
-        EmployeeBusiness = 5
+        EmployeeBusiness = 5,
+        // 055's appointment statistics: one employee at the active provider clinic (business), EmployeeBusiness.
+        EmployeeAtProviderClinic = EmployeeBusiness
     }
 }
