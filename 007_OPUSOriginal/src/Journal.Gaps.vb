@@ -3196,16 +3196,6 @@ Partial Public Class Journal
         ToolStripButton1To4_Clicked(PlannedButton, Nothing)
     End Sub
 
-    ' From Journal.17.vb; waits for: 'PrintBehAvtale' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuVisKjOrtBehAvtale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVisKjOrtBehAvtale.Click
-        ' The agreement is printed for the RefTBID of the current journal row, without split
-        ' periods.
-        Dim lngRefTBID As Long = objJr.rs.Fields("RefTBID").Value
-        Dim blnSplittedPeriods As Boolean = False
-
-        PrintBehAvtale(lngRefTBID, blnSplittedPeriods, "", "", True, False)
-    End Sub
-
     ' From Journal.17.vb; waits for: Type 'SnomedCTStat' is not defined.
     Private Function CreateTeeth() As Boolean
         Dim ST As SnomedCTStat
@@ -8462,15 +8452,6 @@ Partial Public Class Journal
         ' Double-clicking a node opens the viewer only when currentTab is above 0, and always at
         ' zoom 1.
         If currentTab > 0 Then btnViewer_Click(sender, e, True, 1, False)
-    End Sub
-
-    ' From JournalProcedures.vb; waits for: 'btnClear_Click' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuHide_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuHide.Click
-        Try
-            btnClear_Click(sender, e)
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
     End Sub
 
     ' From JournalProcedures.vb; waits for: 'btnViewer_Click' is not declared. It may be inaccessible due to its protection level.

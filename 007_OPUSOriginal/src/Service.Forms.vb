@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of Service.vb; they wait for the forms/reports and members named below (issues 14, 15). Avtrykk, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, frmTimepriser, frm_BehGrupper, frmPasientStat, frmTannlegevakt, frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose build now (their members stand in Service.Screens.vb). Still waiting: FKassen, Notatblokk, Utestående, frmAbonn, frmAnnouncementSearch, frmCfgAccLink, frmDefTrygd, frmDigitalNorrador, frmFritekstjournal, frmHenvList, frmOmsetn, frmOmsetn2, frmPaymentView, frmRptTHD, frmSnomedToothHealthStatus, frmTannlanradex, frmUtskriftFakturor, frm_RptJourLabel, frm_JournalStat, frmArbStasjon, rptTilbud; members of left-out code AdminAuditDB, CDR, Dimaxis, GetCompensationSumTVR2008, OKToOpenBalance, QueryAuditDB, RollBackTVR, SkrivNoSamleregning*, SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema*, SkrivNoTrygdSoknadYrkesskade, StartBetaling, StartFakturering, StartNorrador, StartPerio, StartPreRequest, SjekkPasient; what stands nowhere: Balanse.
+' Left out: members moved unchanged out of Service.vb; they wait for the forms/reports and members named below (issues 14, 15). Avtrykk, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, frmTimepriser, frm_BehGrupper, frmPasientStat, frmTannlegevakt, frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose build now, and (s6-f) frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd (their members stand in Service.Screens.vb). Still waiting: FKassen, Notatblokk, Utestående, frmAbonn, frmAnnouncementSearch, frmCfgAccLink, frmDigitalNorrador, frmHenvList, frmOmsetn, frmOmsetn2, frmPaymentView, frmRptTHD, frmSnomedToothHealthStatus, frmTannlanradex, frmUtskriftFakturor, rptTilbud; members of left-out code AdminAuditDB, CDR, Dimaxis, GetCompensationSumTVR2008, OKToOpenBalance, QueryAuditDB, RollBackTVR, SkrivNoSamleregning*, SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema*, SkrivNoTrygdSoknadYrkesskade, StartBetaling, StartFakturering, StartNorrador, StartPerio, StartPreRequest, SjekkPasient; what stands nowhere: Balanse.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
@@ -228,15 +228,6 @@ ErrorHandler:
     End Sub
 
 
-
-    Function GetCfgTrRefForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgTrRefForm
-        Try
-            Return New frmDefTrygd
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
     Function GetCfgDigitalNorradorForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgDigitalNorradorForm
         Try

@@ -1,4 +1,4 @@
-' Members moved unchanged back out of the left-out Service.Forms.vb (and Service.3.Forms.vb): the screens they open build now (InngGiro2, Reseptutskrift; s5-frm7: frmTimepriser, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt).
+' Members moved unchanged back out of the left-out Service.Forms.vb (and Service.3.Forms.vb): the screens they open build now (InngGiro2, Reseptutskrift; s5-frm7: frmTimepriser, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd).
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
@@ -270,6 +270,14 @@ ErrorHandler:
             Else
                 Return Nothing
             End If
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+    Function GetCfgTrRefForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgTrRefForm
+        Try
+            Return New frmDefTrygd
         Catch ex As System.Exception
             VisErr(ex)
             Return Nothing

@@ -232,5 +232,33 @@ namespace OPUS.Server.Facade
             // the data layer.
             return tandenFacade.CountPreviousClaims(ClinicID, PatientID, date, onlyNonSubmitted);
         }
+
+        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
+        {
+
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.UpdateSePreDefDentalContract(updatedDataSet);
+
+        }
+
+        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetExtendedSeFKInfoByActorID(actorID);
+
+        }
+
+        public DataSet GetSeFKPatientByActorID(int actorID)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+
+            return tandenFacade.GetSeFKPatientByActorID(actorID);
+
+        }
     }
 }

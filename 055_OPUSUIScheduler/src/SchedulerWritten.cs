@@ -136,6 +136,25 @@ namespace OPUS.Main
 
 namespace OPUS.UI.Scheduler
 {
+    // The days of the week as flags: a planner's ShowWeekDay (smallint) is a mask of them, and SchedulerUI shows only
+    // the days whose flag is set (None: every day). The bits run from Monday; no SQL or form of the first commit
+    // gives them: new.
+    [Flags]
+    public enum OpusWeekDay : short
+    {
+        None = 0,
+        Monday = 1,
+        Tuesday = 2,
+        Wednesday = 4,
+        Thursday = 8,
+        Friday = 16,
+        Saturday = 32,
+        Sunday = 64
+    }
+}
+
+namespace OPUS.UI.Scheduler
+{
     // Whether the clinic reached the patient about a missed booking: the CodeX of the booking's Journal row with
     // Kode 3100 (070's waiting-list SQL reads it as AbsentCodeX), shown by frmWatchList in its PhoneContact column.
     // The first commit names no values (the cancel dialog that writes them stands nowhere): new.

@@ -957,6 +957,7 @@ namespace OPUS.Main
             this.mnuPricelist.Name = "mnuPricelist";
             this.mnuPricelist.Size = new Size(239, 22);
             this.mnuPricelist.Text = "Pricelist";
+            this.mnuPricelist.Click += new System.EventHandler(mnuPricelist_Click);
             //
             // mnuListOfPriceLists
             //
@@ -1151,12 +1152,14 @@ namespace OPUS.Main
             this.mnuBusinessPassword.Name = "mnuBusinessPassword";
             this.mnuBusinessPassword.Size = new Size(239, 22);
             this.mnuBusinessPassword.Text = "Change business password";
+            this.mnuBusinessPassword.Click += new System.EventHandler(mnuBusinessPassword_Click);
             //
             // mnuMaterials
             //
             this.mnuMaterials.Name = "mnuMaterials";
             this.mnuMaterials.Size = new Size(239, 22);
             this.mnuMaterials.Text = "Materials/Bonding/Liner";
+            this.mnuMaterials.Click += new System.EventHandler(this.materialsBondingLinerToolStripMenuItem_Click);
             //
             // mnuDBManager
             //

@@ -21,8 +21,6 @@ namespace OPUS.Main
             this.mnuHealthDeclaration1.Click += new System.EventHandler(this.mnuHealthDeclaration1_Click);
             // line 515
             this.mnuDentalRecord1.Click += new System.EventHandler(this.mnuDentalRecord1_Click);
-            // line 521
-            this.mnuAppointmentBook1.Click += new System.EventHandler(this.mnuAppointmentBook1_Click);
             // line 557
             this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 575
@@ -302,8 +300,6 @@ namespace OPUS.Main
             this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
             // line 1047
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
-            // line 1054
-            this.mnuPricelist.Click += new System.EventHandler(mnuPricelist_Click);
             // line 1076
             this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
             // line 1083
@@ -340,8 +336,6 @@ namespace OPUS.Main
             this.mnuActivityAuditing.Click += new System.EventHandler(mnuActivityAuditing_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
-            // line 1274
-            this.mnuMaterials.Click += new System.EventHandler(this.materialsBondingLinerToolStripMenuItem_Click);
             // line 1282
             this.mnuDBManager.Click += new System.EventHandler(this.mnuDBManager_Click);
             // line 1290
@@ -362,8 +356,6 @@ namespace OPUS.Main
             this.mnuSfmSync.Click += new System.EventHandler(this.mnuSfmSync_Click);
             // line 1389
             this.mnuSfmResetPin.Click += new System.EventHandler(this.mnuSfmResetPin_Click);
-            // line 1134
-            this.mnuBusinessPassword.Click += new System.EventHandler(mnuBusinessPassword_Click);
         }
 
         // frmOPUS.4.Designer.cs
@@ -385,8 +377,6 @@ namespace OPUS.Main
             this._cmdALVENIAStatus.Click += new System.EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
             // line 198
             this._cmdALVENIASearch.Click += new System.EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
-            // line 238
-            this._cmdFMNotifications.Click += new System.EventHandler(this._cmdFMNotifications_Click);
             // line 382
             this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // line 406
@@ -404,14 +394,6 @@ namespace OPUS.Main
         // frmOPUS.Written.cs
         private void WaitingHandlers_frmOPUS_Written_cs()
         {
-            // line 125
-            this.mnuEmployeePassword.Click += new EventHandler(this.mnuEmployeePassword_Click);
-            // line 158 (after the lines above were moved)
-            this.mnuGlbBusinessPassword1.Click += new EventHandler(this.mnuGlbBusinessPassword1_Click);
-            // line 159 (after the lines above were moved)
-            this.mnuGlbBusinessPassword3.Click += new EventHandler(this.mnuGlbBusinessPassword3_Click);
-            // line 160 (after the lines above were moved)
-            this.mnuGlbBusinessPassword4.Click += new EventHandler(this.mnuGlbBusinessPassword4_Click);
             // line 51 (after the lines above were moved)
             _objGlobal.DelCheckNecessaryFKParameters = OpusGlobal_CheckNecessaryFKParameters;
             // line 50 (after the lines above were moved)

@@ -60,7 +60,9 @@ namespace OPUS.UI.General
 		NotSet = General, STRING_TYPE = General, Check = General, All = General, ftCharacter = General, NamedList = General,
 		NumericExLeadingZero = General,
 		// frmRptFDoctorCert2's designer; likewise General.
-		LongString = General
+		LongString = General,
+		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
+		Control = General
 	}
 
 	/// <summary>
@@ -193,6 +195,10 @@ namespace OPUS.UI.General
         Journal,
         // 006's PerioStatisticsViewModel prints its statistics list (rptDynamicDataset) with this type; stands nowhere: new.
         ThermalPrint,
+        // 018's frmPaymentSpecification prints the payment specification (rptPaymentSpecification) with it; new.
+        NoETK,
+        // 007's modAReports.PrintAb (a subscription agreement) prints with this type; new.
+        Abonnement,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
         // 055's frmToday prints today's list after asking the user, or previews it: the same type.

@@ -174,32 +174,11 @@ namespace OPUS.WebService
             return d.ResetSeClaimMessageTreated(seFKResponseID, faktID);
         }
 
-        public DataSet UpdateSePreDefDentalContract(DataSet updatedDataSet)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.UpdateSePreDefDentalContract(updatedDataSet);
-        }
-
         public DataSet GetSeFKResponseMessageByID(int messageID)
         {
             Dental d = new Dental();
             d.LoginInfo = LoginInfo;
             return d.GetSeFKResponseMessageByID(messageID);
-        }
-
-        public DataSet GetSeFKPatientByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetSeFKPatientByActorID(actorID);
-        }
-
-        public DataSet GetExtendedSeFKInfoByActorID(int actorID)
-        {
-            Dental d = new Dental();
-            d.LoginInfo = LoginInfo;
-            return d.GetExtendedSeFKInfoByActorID(actorID);
         }
 
         public DataSet GetSeDentalCareContractByActorID(int actorID)

@@ -184,7 +184,10 @@ namespace OPUS.Main
         NorwayWithLSF = 0x40000000,
         // 018's blank health declaration (rptHealth) leaves three fields out for Spanish installations; no value in the
         // first commit: new bit that no OpusBuild flag uses.
-        Spanish = 0x10000
+        Spanish = 0x10000,
+        // 032's PriceListUI deletes empty prices on the server before loading the price lists in this country; no
+        // value in the first commit: new bit that no OpusBuild flag uses.
+        Azerbadjan = 0x20000
     }
 
     [Serializable]
@@ -302,7 +305,12 @@ namespace OPUS.Main
         OpusMembershipProvider = 1,
         DomainMembershipProvider = 2,
         OpusProvider = OpusMembershipProvider,
-        AdProvider = DomainMembershipProvider
+        AdProvider = DomainMembershipProvider,
+        // 032's frmUser/frmUserSettings name the providers so: none chosen, the program's own, the domain's.
+        Undefined = None,
+        Opus = OpusMembershipProvider,
+        Domain = DomainMembershipProvider,
+        Active_Directory = DomainMembershipProvider
     }
 
     [Serializable]
@@ -500,6 +508,23 @@ namespace OPUS.Main
         ChkNewGraphics = Modify,
         // 055's frmScheduler: the right to send SMS/e-mail reminders, an executing right.
         SendAccess = Execute,
+        // 032's PasswordControler asks these of the change-password dialog: ADD_EDIT (the user's own employee or
+        // business) is AddEdit; ADD_EDIT_OR_REJECT (another's) adds the right to remove (reject) a password, Delete.
+        ADD_EDIT = AddEdit,
+        ADD_EDIT_OR_REJECT = AddEdit | Delete,
+        // 032's ctrlPermissionEntity (a rights row: Read, Create, Modify, Delete, View and Yes boxes) names the first six
+        // rights in capitals; ACCESS is its View box.
+        READ = Read,
+        CREATE = Create,
+        MODIFY = Modify,
+        DELETED = Delete,
+        ACCESS = View,
+        YES = Yes,
+        // 032's frmUser asks ReadOnly (Read) where the chosen user is the user logged in and Locked of its new, delete
+        // and list controls and of saving another user (its "all access"); frmUserSettings asks SaveUser of its
+        // directory box: the rights of a read/full-control entity (UserGroup_R_FC), so full control.
+        Locked = FullControl,
+        SaveUser = FullControl,
         // 055's dialogPride leaves its provider help buttons without a right under NONE (None).
         NONE = None
     }

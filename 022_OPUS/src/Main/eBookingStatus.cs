@@ -28,12 +28,16 @@ namespace OPUS.Main
         Deleted = DeletedBySchedular,
         // 055's frmScheduler (cancel a booking) spells it this way.
         Canceled = Cancelled,
+        // 055's SchedulerUI and UIScheduler name the booking in force (the normal state: only it may be moved, and its
+        // menu offers open, move and print; a booking's status before any move) with these words.
+        Confirmed = Active,
+        Open = Active,
+        normal = Active,
         // 055's frmToday: the patient did not come (shown as absentee): Absentee. A booking marked not to be booked
         // (skipped like a no-show when the list scrolls to the next patient) has no value in the first commit: new.
         NoShow = Absentee,
         DontBook = 12,
-        // 055's appointment statistics counts the hours of kept (Confirmed: the booking in force) and missed bookings.
-        Confirmed = Active,
+        // 055's appointment statistics counts the hours of kept (Confirmed, above) and missed bookings.
         Absent = Absentee
     }
 }
