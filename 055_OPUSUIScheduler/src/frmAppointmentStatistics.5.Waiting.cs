@@ -50,7 +50,7 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        // waits for: CS0246: The type or namespace name 'frmActorGroup' could not be found (the patient group dialog stands nowhere)
+        // waits for: CS1729: 'frmActorGroup' does not contain a constructor that takes 2 arguments (032's takes the actor groups' data set first)
         private void ManageCategories()
         {
             try
