@@ -36,6 +36,9 @@ namespace OPUS.UI.Main
         public DSControlFiller DataSource { get; set; }
         public bool OnlyActiveEmployee { get; set; }
         public bool DisableCboLayout { get; private set; }
+        // 055's frmAppointmentStatistics sets VisualLink: each combo lists the rows of the level chosen above; without
+        // it every business and every employee is listed.
+        public bool VisualLink { get; set; } = true;
 
         public ctrlInternalActor()
         {
@@ -110,7 +113,7 @@ namespace OPUS.UI.Main
         {
             if (DataSource == null)
                 return;
-            string filter = cboEnterprise.SelectedValue is int ? "Enterprise_ID = " + (int)cboEnterprise.SelectedValue : "";
+            string filter = VisualLink && cboEnterprise.SelectedValue is int ? "Enterprise_ID = " + (int)cboEnterprise.SelectedValue : "";
             Bind(cboBusiness, new DataView(DataSource.EnterpriseBusiness, filter, "CompanyName", DataViewRowState.CurrentRows), "Business_ID", "CompanyName");
             FillEmployees();
         }
@@ -119,7 +122,7 @@ namespace OPUS.UI.Main
         {
             if (DataSource == null)
                 return;
-            string filter = cboBusiness.SelectedValue is int ? "Business_ID = " + (int)cboBusiness.SelectedValue : "";
+            string filter = VisualLink && cboBusiness.SelectedValue is int ? "Business_ID = " + (int)cboBusiness.SelectedValue : "";
             if (OnlyActiveEmployee)
                 filter = (filter.Length > 0 ? filter + " AND " : "") + "Active = true";
             DataTable employees = new DataView(DataSource.BusinessEmployee, filter, "DisplayedName", DataViewRowState.CurrentRows)

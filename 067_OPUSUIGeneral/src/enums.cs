@@ -201,13 +201,17 @@ namespace OPUS.UI.General
         Abonnement,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
+        // 055's frmToday prints today's list after asking the user, or previews it: the same type.
+        PromptUserOrPreview = PrintPreview,
         // 007's modFaktura prints the Finnish gathered invoice (rptFSamling, "kassasamling") with it: the GatheredInvoice type.
         rptFKassasamling = GatheredInvoice,
         // 007's epicrises, Kela forms and NAV forms (and 049's dental examination) print as a plain report with it: the
         // Standard profile (7000) that every other report uses.
         Report = Standard,
 		// 055's frmScheduler prints the appointment card under this name.
-		AppointmentCard = AppmtCard
+		AppointmentCard = AppmtCard,
+		// 055's appointment statistics prints its grid with the plain report profile (Standard), chosen without asking.
+		Automatic = Standard
 	}
 
 	/// <summary>

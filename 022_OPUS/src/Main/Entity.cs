@@ -767,6 +767,8 @@ namespace OPUS.Main
         // entity 070 registers (Application_Material) under another name; its toolbox button asks DentSelections, which
         // no seed or upgrade step registers: new.
         Materials = Application_Material,
-        DentSelections = 689
+        DentSelections = 689,
+        // 055's dialogPride ties its provider help buttons to ALL with Permission.NONE: no entity, no check (None).
+        ALL = None
     }
 }

@@ -244,7 +244,9 @@ namespace OPUS.Main
         // 032's MainActorBaseUI shows OPplicare's patients by age group, and frmPatientSettings names the age-group
         // option for TannhelseSky: one type under two names; no value in the first commit: new.
         OPplicare = 12,
-        TannhelseSky = OPplicare
+        TannhelseSky = OPplicare,
+        // 055's waiting-list statistics shows its age-group choices in Elderix; no value in the first commit: new.
+        Elderix = 13
     }
 
     [Serializable]
@@ -522,7 +524,9 @@ namespace OPUS.Main
         // and list controls and of saving another user (its "all access"); frmUserSettings asks SaveUser of its
         // directory box: the rights of a read/full-control entity (UserGroup_R_FC), so full control.
         Locked = FullControl,
-        SaveUser = FullControl
+        SaveUser = FullControl,
+        // 055's dialogPride leaves its provider help buttons without a right under NONE (None).
+        NONE = None
     }
 
     [Serializable]

@@ -81,7 +81,9 @@ namespace OPUS.Main
         V8SMSAuthenticationMessageLength,
         V8SMSAuthenticationResendSmsCodeTimes,
         frmPaymentViewSettings,
-        frmDentalRecordSettings
+        frmDentalRecordSettings,
+        // 055's frmAppointments keeps its shown columns under this name: FormAppointmentsShownColumns.
+        apps__Columns = FormAppointmentsShownColumns
     }
 
     [Serializable]
@@ -319,7 +321,18 @@ namespace OPUS.Main
         // 055's UIScheduler: the call centre function (load the resources' bookings without an employee filter) and
         // show the clinic (with the resource) in the booking.
         CallCenter_AllOrNothing = Callcenterfunction,
-        DisplayPatientBusinessAndResource = DisplayClinicInBooking
+        DisplayPatientBusinessAndResource = DisplayClinicInBooking,
+        // 055's frmToday and frmTodaySetting keep the shown columns of today's patients (070's setting 36 of group 3000,
+        // "the columns shown in today's patients") under these names.
+        THODA_SETTING = TodaysPatients,
+        TodaysPatientsGridView = TodaysPatients
+    }
+
+    // The setting groups by name (the GroupCode of 070's Setting rows), as 055's frmToday asks for its group.
+    public enum SettingGroup
+    {
+        // The planner's settings (070's OpusDBPredef: group 3000).
+        Scheduler = 3000
     }
 
     [Serializable]
