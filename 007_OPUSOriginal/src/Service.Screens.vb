@@ -283,4 +283,27 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+
+    ''' <summary>
+    ''' Forwards to SjekkPasient. The ByRef counters receive its results. The text, flag and two
+    ''' counters it also fills are locals here and are dropped.
+    ''' </summary>
+    Sub CheckToothHelathInfoByPatientID(ByVal PID As Integer, ByVal Dato1 As Date, ByVal Dato2 As Date, ByVal FDato As Object, ByRef ParST As Integer, ByRef ParDT As Integer, ByRef ParMT As Integer, ByRef ParFT As Integer, ByRef ParAPROX As Integer, ByRef ParAPROXD1D2 As Integer, ByRef ParDECFL As Integer, ByRef ParDECT As Integer, Optional ByRef ParD0 As Integer = 0, Optional ByRef ParD1 As Integer = 0, Optional ByRef ParD2 As Integer = 0, Optional ByRef ParD3 As Integer = 0, Optional ByRef ParD4 As Integer = 0, Optional ByRef ParD5 As Integer = 0, Optional ByRef ParD6 As Integer = 0, Optional ByRef ParIMPLANTATER As Integer = 0, Optional ByRef ParSS As Integer = 0, Optional ByRef ParDS As Integer = 0, Optional ByRef ParMS As Integer = 0, Optional ByRef ParFS As Integer = 0, Optional ByRef ParD_APROX As Integer = 0, Optional ByRef ParF_APROX As Integer = 0, Optional ByRef GrenseMT As Short = 0, Optional ByRef ParFissur67T As Integer = 0, Optional ByRef ParErosjonPermT As Integer = 0) Implements BusinessLogic.Interfaces.IClassicService.CheckToothHelathInfoByPatientID
+
+        Dim S As String = ""
+        Dim rapp As Boolean = False
+        Dim new_data1 As Integer = 0, new_data2 As Integer = 0
+
+        SjekkPasient(PID, Dato1, Dato2, FDato, ParST, ParDT, ParMT, ParFT, ParAPROX, ParAPROXD1D2, ParDECFL, ParDECT, ParD0, ParD1, ParD2, ParD3, ParD4, ParD5, ParD6, ParIMPLANTATER, ParSS, ParDS, ParMS, ParFS, ParD_APROX, ParF_APROX, GrenseMT, ParFissur67T, ParErosjonPermT, S, Nothing, rapp, new_data1, new_data2)
+
+    End Sub
+
+    Public Function GetFrmSnomedToothHealthStatus() As Form Implements BusinessLogic.Interfaces.IClassicService.GetFrmSnomedToothHealthStatus
+        Try
+            Return New frmSnomedToothHealthStatus
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

@@ -9,7 +9,7 @@
 Public Module THStatBas
 
     ' Totals the report forms keep across patients (set, summed and read by the callers).
-    Public ST, DT, MT, FT, DS, MS, FS, DFS, DFT, DMFS, DMFSS, DMFST, DSa, FSa, BSI As Integer
+    Public ST, DT, MT, FT, DMFT, DS, MS, FS, DFS, DFT, DMFS, DMFSS, DMFST, DSa, FSa, BSI As Integer
     Public D0, D1, D2, D3, D4, D5, D6 As Integer
     Public DT0, DT1TIL2, DT3TIL4, DT5PLUSS, DT0MFT1PLUSS As Integer
     Public DMFT0, DMFT1TIL4, DMFT5TIL9, DMFT10TIL14, DMFT15PLUSS, DMFT1PLUSS As Integer
@@ -177,9 +177,9 @@ Public Module THStatBas
                             ByRef ParD4 As Integer, ByRef ParD5 As Integer, ByRef ParD6 As Integer, ByRef ParIMPLANTATER As Integer, _
                             ByRef ParSS As Integer, ByRef ParDS As Integer, ByRef ParMS As Integer, ByRef ParFS As Integer, _
                             ByRef ParD_APROX As Integer, ByRef ParF_APROX As Integer, ByRef GrenseMT As Integer, _
-                            ByRef ParFissur67T As Integer, ByRef ParErosjonPermT As Integer, _
-                            ByVal sWhere As String, ByVal rsJournal As Object, ByVal bRapport As Boolean, _
-                            ByRef ParFissureTeeth As Integer, ByRef ParFissureSurfaces As Integer)
+                            Optional ByRef ParFissur67T As Integer = 0, Optional ByRef ParErosjonPermT As Integer = 0, _
+                            Optional ByVal sWhere As String = "", Optional ByVal rsJournal As Object = Nothing, Optional ByVal bRapport As Boolean = False, _
+                            Optional ByRef ParFissureTeeth As Integer = 0, Optional ByRef ParFissureSurfaces As Integer = 0)
 
         Dim rows As DataTable = TryCast(rsJournal, DataTable)
         If rows Is Nothing Then

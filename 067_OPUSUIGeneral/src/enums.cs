@@ -207,7 +207,9 @@ namespace OPUS.UI.General
         // Standard profile (7000) that every other report uses.
         Report = Standard,
 		// 055's frmScheduler prints the appointment card under this name.
-		AppointmentCard = AppmtCard
+		AppointmentCard = AppmtCard,
+		// 007's frmSnomedToothHealthStatus prints its statistics grid as a plain report with it: the Standard profile.
+		BasisUtskrift = Standard
 	}
 
 	/// <summary>

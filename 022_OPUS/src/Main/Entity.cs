@@ -767,6 +767,9 @@ namespace OPUS.Main
         // entity 070 registers (Application_Material) under another name; its toolbox button asks DentSelections, which
         // no seed or upgrade step registers: new.
         Materials = Application_Material,
-        DentSelections = 689
+        DentSelections = 689,
+        // 007's frmSnomedToothHealthStatus sets _hasAccessToExtendedStatistics from Dental: the extended-statistics module
+        // entity 070 registers (Module_ExtendedStatistics, "Able to use extended statistics", Application_Yes) under another name.
+        Dental = Module_ExtendedStatistics
     }
 }

@@ -522,7 +522,10 @@ namespace OPUS.Main
         // and list controls and of saving another user (its "all access"); frmUserSettings asks SaveUser of its
         // directory box: the rights of a read/full-control entity (UserGroup_R_FC), so full control.
         Locked = FullControl,
-        SaveUser = FullControl
+        SaveUser = FullControl,
+        // 007's frmSnomedToothHealthStatus asks ToolbarButton of the extended-statistics module (an Application_Yes entity):
+        // its single right, Yes.
+        ToolbarButton = Yes
     }
 
     [Serializable]
