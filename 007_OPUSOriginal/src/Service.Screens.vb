@@ -1,4 +1,4 @@
-' Members moved unchanged back out of the left-out Service.Forms.vb (and Service.3.Forms.vb): the screens they open build now (InngGiro2, Reseptutskrift; s5-frm7: frmTimepriser, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd).
+' Members moved unchanged back out of the left-out Service.Forms.vb (and Service.3.Forms.vb): the screens they open build now (InngGiro2, Reseptutskrift; s5-frm7: frmTimepriser, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd; s6-f2: frmSnomedToothHealthStatus, and CheckToothHelathInfoByPatientID over THStatBas.SjekkPasient).
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service

@@ -2,7 +2,8 @@
 // IClassicService.Forms.cs as their forms came in: the payment screen InngGiro2 and the prescription form Reseptutskrift;
 // the others after a re-check of 007's left-out Service pieces, s4-sweep7; s5-frm7: the setup and survey forms frmTimepriser,
 // CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt,
-// frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd).
+// frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd; s6-f2:
+// frmSnomedToothHealthStatus and the tooth count CheckToothHelathInfoByPatientID).
 namespace OPUS.BusinessLogic.Interfaces
 {
     public partial interface IClassicService
