@@ -211,7 +211,9 @@ namespace OPUS.UI.General
 		// 055's frmScheduler prints the appointment card under this name.
 		AppointmentCard = AppmtCard,
 		// 055's appointment statistics prints its grid with the plain report profile (Standard), chosen without asking.
-		Automatic = Standard
+		Automatic = Standard,
+		// 007's frmSnomedToothHealthStatus prints its statistics grid as a plain report with it: the Standard profile.
+		BasisUtskrift = Standard
 	}
 
 	/// <summary>

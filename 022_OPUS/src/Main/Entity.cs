@@ -769,6 +769,9 @@ namespace OPUS.Main
         Materials = Application_Material,
         DentSelections = 689,
         // 055's dialogPride ties its provider help buttons to ALL with Permission.NONE: no entity, no check (None).
-        ALL = None
+        ALL = None,
+        // 007's frmSnomedToothHealthStatus sets _hasAccessToExtendedStatistics from Dental: the extended-statistics module
+        // entity 070 registers (Module_ExtendedStatistics, "Able to use extended statistics", Application_Yes) under another name.
+        Dental = Module_ExtendedStatistics
     }
 }

@@ -526,7 +526,10 @@ namespace OPUS.Main
         Locked = FullControl,
         SaveUser = FullControl,
         // 055's dialogPride leaves its provider help buttons without a right under NONE (None).
-        NONE = None
+        NONE = None,
+        // 007's frmSnomedToothHealthStatus asks ToolbarButton of the extended-statistics module (an Application_Yes entity):
+        // its single right, Yes.
+        ToolbarButton = Yes
     }
 
     [Serializable]
