@@ -123,4 +123,15 @@ Partial Public Class Journal
     End Sub
 
 
+
+    Private Sub ClearData()
+        ClearPicture()
+        ResetTags()
+        SetDirtyFalse()
+        UnSelectTeeth()
+    End Sub
+
+    Private Sub UnSelectTeeth()
+        ResetChosenTeeth()
+    End Sub
 End Class

@@ -1940,19 +1940,6 @@ Partial Public Class Journal
         MessageBroker.Instance.PostMessage(Me, openDialogueArgs, MessageQueues.Default)
     End Sub
 
-    ' From Journal.13.vb; waits for: 'SetDirtyFalse' is not declared. It may be inaccessible due to its protection level.
-    Private Sub ClearData()
-        ClearPicture()
-        ResetTags()
-        SetDirtyFalse()
-        UnSelectTeeth()
-    End Sub
-
-    ' From Journal.13.vb; waits for: 'ResetChosenTeeth' is not declared. It may be inaccessible due to its protection level.
-    Private Sub UnSelectTeeth()
-        ResetChosenTeeth()
-    End Sub
-
     ' From Journal.14.vb; waits for: 'DeleteFileHandlingPermanently' is not a member of 'AuditEvent'.
     Private Sub FileDeleted(ByVal eventSender As Object, ByVal eventArgs As FileChangeEventArgs)
         UserMessage.ShowInformation(String.Format(OPUS.BusinessLogic.Properties.Resources.FileControllerFileDeleted, eventArgs.FileData.FileTitle))

@@ -1,4 +1,6 @@
 Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports OPUS.Original
 Imports Xunit
 
@@ -18,5 +20,35 @@ Public Class JournalTests
             Assert.Equal(30S, JOURNAL1.SSCol.Files)
         End Using
     End Sub
+
+    ' Swedish totals (CalculateSVTVR, which VelgFraBase and the line editor call): only done rows (u, stu, psu) count;
+    ' the fee less the subsidy refund (Insurance1) is the patient's share, the TVR values (Insurance2) their own sum.
+    <Fact>
+    Public Sub SwedishTotalsCountOnlyDoneRows()
+        Using j As New Journal(New Size(800, 600))
+            j.InitializeNoShow()
+            Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+            Dim dv As DataGridView = CType(GetType(Journal).GetProperty("DV", flags).GetValue(j), DataGridView)
+            AddRow(dv, "u", 1000, 400, 150)
+            AddRow(dv, "stu", 500, 100, 0)
+            AddRow(dv, "p", 9000, 9000, 9000)
+            j.CalculateSVTVR()
+            Assert.Equal(500.0, Double.Parse(LabelText(j, "lblFKArvodeSum")))
+            Assert.Equal(1000.0, Double.Parse(LabelText(j, "lblPatAvgSum")))
+            Assert.Equal(150.0, Double.Parse(LabelText(j, "lblTVR2008Sum")))
+        End Using
+    End Sub
+
+    Private Shared Sub AddRow(dv As DataGridView, status As String, fee As Double, refund As Double, tvr As Double)
+        Dim r As DataGridViewRow = dv.Rows(dv.Rows.Add())
+        r.Cells(JOURNAL1.SSCol.Status).Value = status
+        r.Cells(JOURNAL1.SSCol.Hon).Value = fee
+        r.Cells(JOURNAL1.SSCol.Insurance1).Value = refund
+        r.Cells(JOURNAL1.SSCol.Insurance2).Value = tvr
+    End Sub
+
+    Private Shared Function LabelText(j As Journal, name As String) As String
+        Return CType(GetType(Journal).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(j), Label).Text
+    End Function
 
 End Class
