@@ -75,4 +75,14 @@ Partial Public Class Journal
             HandleError(ex)
         End Try
     End Sub
+
+    Private Sub PrintElectronicDialogue()
+        Dim recordId As Integer
+        recordId = CType(objJr.rs.Fields("ID").Value, Integer)
+        Dim dialogueCtrl As New BusinessLogic.Controllers.DialogueController()
+        Dim dialogueMessage As Dialogue = dialogueCtrl.GetDialogueByRecordId(recordId)
+        MessageBroker.Instance.PostMessage(Me, New RequestPrintExternalMessageEventArgs(dialogueMessage, OpusGlobal.Instance().App.Country))
+        ' An audit entry is recorded for every print request, after the request is posted.
+        Me.AuditRegisterDialoguePrinted()
+    End Sub
 End Class

@@ -193,4 +193,19 @@ Partial Public Class Journal
 
 
 
+
+    Private Function AuditRegisterDialoguePrinted()
+
+        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.JournalRegisterDialoguePrinted, Global.Opus.Main.AuditSeverity.Nothing, "Register dialogue printed", False))
+    End Function
+
+    Private Function AuditRegisterRemittancePrinted()
+
+        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.Registerskickatremissblankett, Global.Opus.Main.AuditSeverity.Nothing, "Register remittance printed", False))
+    End Function
+
+    Private Function AuditRegisterRemittanceResponsePrinted()
+
+        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.JournalRegisterRemittanceResponsePrinted, Global.Opus.Main.AuditSeverity.Nothing, "Register remittance response printed", False))
+    End Function
 End Class

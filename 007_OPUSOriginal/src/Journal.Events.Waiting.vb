@@ -217,10 +217,6 @@ Partial Public Class Journal
         ShowElectronicDialogue()
     End Sub
 
-    Friend Sub mnuPrintDialogue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDialogue.Click
-        PrintElectronicDialogue()
-    End Sub
-
     ' The journal printout dialog, as the planned print's patient list opens it.
     Friend Sub JournalM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Click
         Dim frmJrn As New frm_rptJournal

@@ -561,4 +561,8 @@ Partial Public Class Journal
     End Sub
 #End Region
 
+
+    Friend Sub mnuPrintDialogue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDialogue.Click
+        PrintElectronicDialogue()
+    End Sub
 End Class

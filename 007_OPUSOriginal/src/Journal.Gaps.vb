@@ -3752,24 +3752,6 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From Journal.19.vb; waits for: 'JournalRegisterDialoguePrinted' is not a member of 'AuditEvent'.
-    Private Function AuditRegisterDialoguePrinted()
-
-        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.JournalRegisterDialoguePrinted, Global.Opus.Main.AuditSeverity.Nothing, "Register dialogue printed", False))
-    End Function
-
-    ' From Journal.19.vb; waits for: 'Nothing' is not a member of 'AuditSeverity'.
-    Private Function AuditRegisterRemittancePrinted()
-
-        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.Registerskickatremissblankett, Global.Opus.Main.AuditSeverity.Nothing, "Register remittance printed", False))
-    End Function
-
-    ' From Journal.19.vb; waits for: 'JournalRegisterRemittanceResponsePrinted' is not a member of 'AuditEvent'.
-    Private Function AuditRegisterRemittanceResponsePrinted()
-
-        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.JournalRegisterRemittanceResponsePrinted, Global.Opus.Main.AuditSeverity.Nothing, "Register remittance response printed", False))
-    End Function
-
     ' From Journal.19.vb; waits for: Type 'Rallavik.UI.Main.Helper.EPrescriptionNorwayFMHelper' is not defined.
     Private Sub ShowPrescription(ByVal sender As Object, ByVal e As System.EventArgs)
 
@@ -8742,17 +8724,6 @@ Partial Public Class Journal
             Return Nothing
         End If
     End Function
-
-    ' From Journal.12.vb; waits for: 'AuditRegisterDialoguePrinted' is not a member of 'Journal'.
-    Private Sub PrintElectronicDialogue()
-        Dim recordId As Integer
-        recordId = CType(objJr.rs.Fields("ID").Value, Integer)
-        Dim dialogueCtrl As New BusinessLogic.Controllers.DialogueController()
-        Dim dialogueMessage As Dialogue = dialogueCtrl.GetDialogueByRecordId(recordId)
-        MessageBroker.Instance.PostMessage(Me, New RequestPrintExternalMessageEventArgs(dialogueMessage, OpusGlobal.Instance().App.Country))
-        ' An audit entry is recorded for every print request, after the request is posted.
-        Me.AuditRegisterDialoguePrinted()
-    End Sub
 
     ' From Journal.14.vb; waits for: 'FilesColPopup_GeneralJournalRecord' is not declared. It may be inaccessible due to its protection level.
     Private Sub FilesColPopup()

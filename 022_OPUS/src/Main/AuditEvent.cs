@@ -83,6 +83,10 @@ namespace OPUS.Main
         PivotReportPrint = 78,
         // Written from 056's SfmHelper (a health declaration confirmed or invalidated): new.
         DentalHealthDeclarationOk = 79,
-        DentalHealthDeclarationInvalidated = 80
+        DentalHealthDeclarationInvalidated = 80,
+        // new: 007 Journal's audits of a printed dialogue, remittance and remittance response (AuditRegister*Printed).
+        JournalRegisterDialoguePrinted = 81,
+        Registerskickatremissblankett = 82,
+        JournalRegisterRemittanceResponsePrinted = 83
     }
 }

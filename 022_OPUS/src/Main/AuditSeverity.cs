@@ -21,6 +21,8 @@ namespace OPUS.Main
         INFORMATION = 16,
         SuperUserInfo = 17,
         // Written from 056's SfmHelper: LOW is Low.
-        LOW = Low
+        LOW = Low,
+        // new: 007 Journal's print audits (AuditRegister*Printed) pass no severity.
+        Nothing = 0
     }
 }

@@ -33,6 +33,8 @@ namespace OPUS.Main
         CUSTOMER = 26,
         NAME = 27,
         PatientRecall = 28,
-        NotDefined = 29
+        NotDefined = 29,
+        // new: 007 Journal's print audits (AuditRegister*Printed) name no table, as None.
+        Nothing = None
     }
 }
