@@ -8388,48 +8388,9 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From JournalProcedures.vb; waits for: 'CDR' is not declared. It may be inaccessible due to its protection level.
-    '''*****************************************************************
-    '''* Procedure: mnuZoom_Click
-    '''*****************************************************************
-    Private Sub mnuZoom_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuZoom.Click
-        ' If both imaging flags are set, the Shick path is taken and the zoom items are ignored.
-        If bShickImaging Then
-            CDR.ZoomPicture(currentImage)
-        ElseIf bDimaxisImaging Then
-            ' Every drop-down item must be a ToolStripMenuItem; anything else, such as a
-            ' separator, makes the loop's cast fail.
-            For Each item As ToolStripMenuItem In mnuZoom.DropDownItems
-                If item.Checked Then
-                    ' The zoom factor comes from the item name, so each item must be named
-                    ' "mnuZoom" followed by a whole percentage. "mnuZoom150" gives 150 / 100 = 1.5
-                    ' and "mnuZoom5" gives 0.05. If no item is checked, the viewer is not called.
-                    Dim zoom As Double = Double.Parse(item.Name.Replace("mnuZoom", "")) / 100
-                    btnViewer_Click(sender, e, True, zoom, True)
-                End If
-            Next
-        End If
-    End Sub
-
     ' From JournalProcedures.vb; waits for: 'StartNAV0807' is not a member of 'Norsk'.
     Private Sub mnuNav0807_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNav0807.Click
         Call Norsk.StartNAV0807(0, 2019)
-    End Sub
-
-    ' From JournalProcedures.vb; waits for: 'btnViewer_Click' is not declared. It may be inaccessible due to its protection level.
-    Private Sub tvImgByType_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvImgByType.NodeMouseDoubleClick
-        ' Double-clicking a node opens the viewer only when currentTab is above 0, and always at
-        ' zoom 1.
-        If currentTab > 0 Then btnViewer_Click(sender, e, True, 1, False)
-    End Sub
-
-    ' From JournalProcedures.vb; waits for: 'btnViewer_Click' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuShow_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuShow.Click
-        Try
-            btnViewer_Click(sender, e, True, 1, False)
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
     End Sub
 
     ' From JournalProcedures.vb; waits for: 'Change' is not a member of 'Permission'.

@@ -2,7 +2,8 @@ Option Strict Off
 Option Explicit On
 ' Journal's own members that stood nowhere, written in their smallest working form from their callers (issue 14):
 ' ClearData calls SetDirtyFalse and UnSelectTeeth calls ResetChosenTeeth (Journal.13.vb); VelgFraBase (Journal.frm.2.vb)
-' and frmJrLinje (Journal.DefInstance.CalculateSVTVR()) call CalculateSVTVR.
+' and frmJrLinje (Journal.DefInstance.CalculateSVTVR()) call CalculateSVTVR; the zoom menu (mnuZoom_Click), the picture
+' tree's double click and the Show menu (JournalProcedures.vb) call btnViewer_Click with three further arguments.
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
 
@@ -40,5 +41,18 @@ Partial Public Class Journal
         lblFKArvodeSum.Text = VB6.Format(refund, "Fixed")
         lblPatAvgSum.Text = VB6.Format(fee - refund, "Fixed")
         lblTVR2008Sum.Text = VB6.Format(tvr, "Fixed")
+    End Sub
+
+    ''' <summary>
+    ''' The picture viewer as the zoom menu (True, the checked item's zoom, True), the picture tree and the Show menu
+    ''' (True, 1, False) open it: the preview's pictures, at that zoom when zoomed, else at the preview's own scaling.
+    ''' </summary>
+    Private Sub btnViewer_Click(ByVal sender As Object, ByVal e As EventArgs, ByVal showViewer As Boolean, ByVal zoom As Double, ByVal zoomed As Boolean)
+        If Not showViewer Then Exit Sub
+        Using f As New frmDxImageViewer(If(zoomed, zoom, BitmapViewer1.Scaling))
+            f.BitmapViewer1.Files = BitmapViewer1.Files
+            f.BitmapViewer1.Directory = BitmapViewer1.Directory
+            f.ShowDialog(Me)
+        End Using
     End Sub
 End Class
