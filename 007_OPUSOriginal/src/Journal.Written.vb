@@ -3,7 +3,9 @@ Option Explicit On
 ' Journal's own members that stood nowhere, written in their smallest working form from their callers (issue 14):
 ' ClearData calls SetDirtyFalse and UnSelectTeeth calls ResetChosenTeeth (Journal.13.vb); VelgFraBase (Journal.frm.2.vb)
 ' and frmJrLinje (Journal.DefInstance.CalculateSVTVR()) call CalculateSVTVR; the zoom menu (mnuZoom_Click), the picture
-' tree's double click and the Show menu (JournalProcedures.vb) call btnViewer_Click with three further arguments.
+' tree's double click and the Show menu (JournalProcedures.vb) call btnViewer_Click with three further arguments;
+' DailyNoticePopup calls SetAllMenuesVisibleFalse and GetShortText, SlettLinje GetShortText, ShowRightClickMenu
+' SeekToJournalRow (those callers still wait in Journal.Gaps.vb for what their comments name).
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
 
@@ -54,5 +56,32 @@ Partial Public Class Journal
             f.BitmapViewer1.Directory = BitmapViewer1.Directory
             f.ShowDialog(Me)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Hides every item of the row menu (mJrGrid), so DailyNoticePopup shows only the items it makes visible again.
+    ''' </summary>
+    Private Sub SetAllMenuesVisibleFalse()
+        For Each item As MenuItem In mJrGrid.MenuItems
+            item.Visible = False
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The row text cut to its first maxLength characters, as the delete question and the log quote it.
+    ''' </summary>
+    Private Function GetShortText(ByVal text As String, ByVal maxLength As Integer) As String
+        If text Is Nothing Then Return ""
+        Return Strings.Left(text, maxLength)
+    End Function
+
+    ''' <summary>
+    ''' Puts rs on the journal row of that ID (from the first row forward, as ADO's Find searches), so the menu that
+    ''' follows acts on it; an empty recordset is left as it is.
+    ''' </summary>
+    Private Sub SeekToJournalRow(ByVal id As Integer, ByVal rs As ADODB.Recordset)
+        If rs.EOF And rs.BOF Then Exit Sub
+        rs.MoveFirst()
+        rs.Find("ID=" & id)
     End Sub
 End Class
