@@ -1940,19 +1940,6 @@ Partial Public Class Journal
         MessageBroker.Instance.PostMessage(Me, openDialogueArgs, MessageQueues.Default)
     End Sub
 
-    ' From Journal.13.vb; waits for: 'SetDirtyFalse' is not declared. It may be inaccessible due to its protection level.
-    Private Sub ClearData()
-        ClearPicture()
-        ResetTags()
-        SetDirtyFalse()
-        UnSelectTeeth()
-    End Sub
-
-    ' From Journal.13.vb; waits for: 'ResetChosenTeeth' is not declared. It may be inaccessible due to its protection level.
-    Private Sub UnSelectTeeth()
-        ResetChosenTeeth()
-    End Sub
-
     ' From Journal.14.vb; waits for: 'DeleteFileHandlingPermanently' is not a member of 'AuditEvent'.
     Private Sub FileDeleted(ByVal eventSender As Object, ByVal eventArgs As FileChangeEventArgs)
         UserMessage.ShowInformation(String.Format(OPUS.BusinessLogic.Properties.Resources.FileControllerFileDeleted, eventArgs.FileData.FileTitle))
@@ -3764,24 +3751,6 @@ Partial Public Class Journal
         End Try
 
     End Sub
-
-    ' From Journal.19.vb; waits for: 'JournalRegisterDialoguePrinted' is not a member of 'AuditEvent'.
-    Private Function AuditRegisterDialoguePrinted()
-
-        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.JournalRegisterDialoguePrinted, Global.Opus.Main.AuditSeverity.Nothing, "Register dialogue printed", False))
-    End Function
-
-    ' From Journal.19.vb; waits for: 'Nothing' is not a member of 'AuditSeverity'.
-    Private Function AuditRegisterRemittancePrinted()
-
-        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.Registerskickatremissblankett, Global.Opus.Main.AuditSeverity.Nothing, "Register remittance printed", False))
-    End Function
-
-    ' From Journal.19.vb; waits for: 'JournalRegisterRemittanceResponsePrinted' is not a member of 'AuditEvent'.
-    Private Function AuditRegisterRemittanceResponsePrinted()
-
-        OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.JournalRegisterRemittanceResponsePrinted, Global.Opus.Main.AuditSeverity.Nothing, "Register remittance response printed", False))
-    End Function
 
     ' From Journal.19.vb; waits for: Type 'Rallavik.UI.Main.Helper.EPrescriptionNorwayFMHelper' is not defined.
     Private Sub ShowPrescription(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -8419,48 +8388,9 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From JournalProcedures.vb; waits for: 'CDR' is not declared. It may be inaccessible due to its protection level.
-    '''*****************************************************************
-    '''* Procedure: mnuZoom_Click
-    '''*****************************************************************
-    Private Sub mnuZoom_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuZoom.Click
-        ' If both imaging flags are set, the Shick path is taken and the zoom items are ignored.
-        If bShickImaging Then
-            CDR.ZoomPicture(currentImage)
-        ElseIf bDimaxisImaging Then
-            ' Every drop-down item must be a ToolStripMenuItem; anything else, such as a
-            ' separator, makes the loop's cast fail.
-            For Each item As ToolStripMenuItem In mnuZoom.DropDownItems
-                If item.Checked Then
-                    ' The zoom factor comes from the item name, so each item must be named
-                    ' "mnuZoom" followed by a whole percentage. "mnuZoom150" gives 150 / 100 = 1.5
-                    ' and "mnuZoom5" gives 0.05. If no item is checked, the viewer is not called.
-                    Dim zoom As Double = Double.Parse(item.Name.Replace("mnuZoom", "")) / 100
-                    btnViewer_Click(sender, e, True, zoom, True)
-                End If
-            Next
-        End If
-    End Sub
-
     ' From JournalProcedures.vb; waits for: 'StartNAV0807' is not a member of 'Norsk'.
     Private Sub mnuNav0807_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNav0807.Click
         Call Norsk.StartNAV0807(0, 2019)
-    End Sub
-
-    ' From JournalProcedures.vb; waits for: 'btnViewer_Click' is not declared. It may be inaccessible due to its protection level.
-    Private Sub tvImgByType_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvImgByType.NodeMouseDoubleClick
-        ' Double-clicking a node opens the viewer only when currentTab is above 0, and always at
-        ' zoom 1.
-        If currentTab > 0 Then btnViewer_Click(sender, e, True, 1, False)
-    End Sub
-
-    ' From JournalProcedures.vb; waits for: 'btnViewer_Click' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuShow_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuShow.Click
-        Try
-            btnViewer_Click(sender, e, True, 1, False)
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
     End Sub
 
     ' From JournalProcedures.vb; waits for: 'Change' is not a member of 'Permission'.
@@ -8755,17 +8685,6 @@ Partial Public Class Journal
             Return Nothing
         End If
     End Function
-
-    ' From Journal.12.vb; waits for: 'AuditRegisterDialoguePrinted' is not a member of 'Journal'.
-    Private Sub PrintElectronicDialogue()
-        Dim recordId As Integer
-        recordId = CType(objJr.rs.Fields("ID").Value, Integer)
-        Dim dialogueCtrl As New BusinessLogic.Controllers.DialogueController()
-        Dim dialogueMessage As Dialogue = dialogueCtrl.GetDialogueByRecordId(recordId)
-        MessageBroker.Instance.PostMessage(Me, New RequestPrintExternalMessageEventArgs(dialogueMessage, OpusGlobal.Instance().App.Country))
-        ' An audit entry is recorded for every print request, after the request is posted.
-        Me.AuditRegisterDialoguePrinted()
-    End Sub
 
     ' From Journal.14.vb; waits for: 'FilesColPopup_GeneralJournalRecord' is not declared. It may be inaccessible due to its protection level.
     Private Sub FilesColPopup()

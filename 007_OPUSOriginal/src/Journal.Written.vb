@@ -1,0 +1,87 @@
+Option Strict Off
+Option Explicit On
+' Journal's own members that stood nowhere, written in their smallest working form from their callers (issue 14):
+' ClearData calls SetDirtyFalse and UnSelectTeeth calls ResetChosenTeeth (Journal.13.vb); VelgFraBase (Journal.frm.2.vb)
+' and frmJrLinje (Journal.DefInstance.CalculateSVTVR()) call CalculateSVTVR; the zoom menu (mnuZoom_Click), the picture
+' tree's double click and the Show menu (JournalProcedures.vb) call btnViewer_Click with three further arguments;
+' DailyNoticePopup calls SetAllMenuesVisibleFalse and GetShortText, SlettLinje GetShortText, ShowRightClickMenu
+' SeekToJournalRow (those callers still wait in Journal.Gaps.vb for what their comments name).
+Partial Public Class Journal
+    Inherits OPUS.UI.General.frmBase
+
+    ''' <summary>
+    ''' Clears the flags of TnDirty, the teeth whose content differs from what was read in (RensTenner's
+    ''' ReDim), so the next load starts clean.
+    ''' </summary>
+    Private Sub SetDirtyFalse()
+        ReDim TnDirty(88)
+    End Sub
+
+    ''' <summary>
+    ''' Drops the teeth and surfaces chosen for a new journal line on the record graphics.
+    ''' </summary>
+    Private Sub ResetChosenTeeth()
+        Me.JournalStatus1.ClearMarkedSurfaces()
+    End Sub
+
+    ''' <summary>
+    ''' The Swedish (OpusLang 1) dental-care subsidy totals over the grid's done rows (status u, stu, psu), which
+    ''' ProcessJournalRow leaves to this method: the fee (Hon) less the subsidy refund (Insurance1) is the patient's
+    ''' share, the refund the insurance's (totalFK1), and the TVR values of Insurance2 the TVR 2008 sum.
+    ''' </summary>
+    Public Sub CalculateSVTVR()
+        Dim fee, refund, tvr As Double
+        For Each row As DataGridViewRow In DV.Rows
+            Select Case LCase(DataKonv.IkkeNull(row.Cells(SSCol.Status).Value))
+                Case "u", "stu", "psu"
+                    fee = fee + DataKonv.IkkeNullTall(row.Cells(SSCol.Hon).Value)
+                    refund = refund + DataKonv.IkkeNullTall(row.Cells(SSCol.Insurance1).Value)
+                    tvr = tvr + DataKonv.IkkeNullTall(row.Cells(SSCol.Insurance2).Value)
+            End Select
+        Next
+        totalFK1 = refund
+        lblFKArvodeSum.Text = VB6.Format(refund, "Fixed")
+        lblPatAvgSum.Text = VB6.Format(fee - refund, "Fixed")
+        lblTVR2008Sum.Text = VB6.Format(tvr, "Fixed")
+    End Sub
+
+    ''' <summary>
+    ''' The picture viewer as the zoom menu (True, the checked item's zoom, True), the picture tree and the Show menu
+    ''' (True, 1, False) open it: the preview's pictures, at that zoom when zoomed, else at the preview's own scaling.
+    ''' </summary>
+    Private Sub btnViewer_Click(ByVal sender As Object, ByVal e As EventArgs, ByVal showViewer As Boolean, ByVal zoom As Double, ByVal zoomed As Boolean)
+        If Not showViewer Then Exit Sub
+        Using f As New frmDxImageViewer(If(zoomed, zoom, BitmapViewer1.Scaling))
+            f.BitmapViewer1.Files = BitmapViewer1.Files
+            f.BitmapViewer1.Directory = BitmapViewer1.Directory
+            f.ShowDialog(Me)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Hides every item of the row menu (mJrGrid), so DailyNoticePopup shows only the items it makes visible again.
+    ''' </summary>
+    Private Sub SetAllMenuesVisibleFalse()
+        For Each item As MenuItem In mJrGrid.MenuItems
+            item.Visible = False
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The row text cut to its first maxLength characters, as the delete question and the log quote it.
+    ''' </summary>
+    Private Function GetShortText(ByVal text As String, ByVal maxLength As Integer) As String
+        If text Is Nothing Then Return ""
+        Return Strings.Left(text, maxLength)
+    End Function
+
+    ''' <summary>
+    ''' Puts rs on the journal row of that ID (from the first row forward, as ADO's Find searches), so the menu that
+    ''' follows acts on it; an empty recordset is left as it is.
+    ''' </summary>
+    Private Sub SeekToJournalRow(ByVal id As Integer, ByVal rs As ADODB.Recordset)
+        If rs.EOF And rs.BOF Then Exit Sub
+        rs.MoveFirst()
+        rs.Find("ID=" & id)
+    End Sub
+End Class
