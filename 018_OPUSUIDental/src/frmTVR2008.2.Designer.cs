@@ -296,7 +296,6 @@ namespace OPUS.UI.Dental {
             this.btnEditNotes.TabIndex = 25;
             this.btnEditNotes.Text = "Ändra";
             this.btnEditNotes.UseVisualStyleBackColor = true;
-            this.btnEditNotes.Click += new System.EventHandler(this.btnEditNotes_Click);
             // 
             // txtNotes
             // 
@@ -664,7 +663,6 @@ namespace OPUS.UI.Dental {
             this.cmdSave.TabIndex = 12;
             this.cmdSave.Text = "Spara (skickas ej)";
             this.cmdSave.UseVisualStyleBackColor = false;
-            this.cmdSave.Click += new System.EventHandler(this.cmdSave_Click);
             // 
             // cmdSavePreassessment
             // 
@@ -678,7 +676,6 @@ namespace OPUS.UI.Dental {
             this.cmdSavePreassessment.Text = "Spara FHP (skickas ej)";
             this.cmdSavePreassessment.UseVisualStyleBackColor = false;
             this.cmdSavePreassessment.Visible = false;
-            this.cmdSavePreassessment.Click += new System.EventHandler(this.cmdSavePreassessment_Click);
             // 
             // txtPreassessmentResponse
             // 
@@ -873,7 +870,6 @@ namespace OPUS.UI.Dental {
             this.btnFKFileStatusInfo.TabIndex = 2;
             this.btnFKFileStatusInfo.TabStop = false;
             this.btnFKFileStatusInfo.UseVisualStyleBackColor = true;
-            this.btnFKFileStatusInfo.Click += new System.EventHandler(this.btnFKFileStatusInfo_Click);
             // 
             // lblFileStatusInformation
             // 
@@ -907,7 +903,6 @@ namespace OPUS.UI.Dental {
             this.btnAttachment.Text = "Bifoga filer";
             this.btnAttachment.UseVisualStyleBackColor = false;
             this.btnAttachment.Visible = false;
-            this.btnAttachment.Click += new System.EventHandler(this.btnAttachment_Click);
             // 
             // cmdGetMessage
             // 
@@ -920,7 +915,6 @@ namespace OPUS.UI.Dental {
             this.cmdGetMessage.Text = "Sök efter svar från FK";
             this.cmdGetMessage.UseVisualStyleBackColor = false;
             this.cmdGetMessage.Visible = false;
-            this.cmdGetMessage.Click += new System.EventHandler(this.cmdGetMessage_Click);
             // 
             // cmdSuperValidateTVR
             // 
@@ -933,7 +927,6 @@ namespace OPUS.UI.Dental {
             this.cmdSuperValidateTVR.TabIndex = 32;
             this.cmdSuperValidateTVR.Text = "Kontrollera, skicka och stäng";
             this.cmdSuperValidateTVR.UseVisualStyleBackColor = false;
-            this.cmdSuperValidateTVR.Click += new System.EventHandler(this.cmdSuperValidateTVR_Click);
             // 
             // btnSubmitClaim
             // 
@@ -946,7 +939,6 @@ namespace OPUS.UI.Dental {
             this.btnSubmitClaim.TabIndex = 29;
             this.btnSubmitClaim.Text = "Skicka ";
             this.btnSubmitClaim.UseVisualStyleBackColor = false;
-            this.btnSubmitClaim.Click += new System.EventHandler(this.btnSubmitClaim_Click);
             // 
             // btnValidateRequest
             // 
@@ -959,7 +951,6 @@ namespace OPUS.UI.Dental {
             this.btnValidateRequest.TabIndex = 28;
             this.btnValidateRequest.Text = "Kontrollera";
             this.btnValidateRequest.UseVisualStyleBackColor = false;
-            this.btnValidateRequest.Click += new System.EventHandler(this.btnValidateRequest_Click);
             // 
             // cmdSubmitPreassessment
             // 
@@ -973,7 +964,6 @@ namespace OPUS.UI.Dental {
             this.cmdSubmitPreassessment.Text = "Skicka FHP";
             this.cmdSubmitPreassessment.UseVisualStyleBackColor = false;
             this.cmdSubmitPreassessment.Visible = false;
-            this.cmdSubmitPreassessment.Click += new System.EventHandler(this.cmdSubmitPreassessment_Click);
             // 
             // cmdValidatePreassessment
             // 
@@ -987,7 +977,6 @@ namespace OPUS.UI.Dental {
             this.cmdValidatePreassessment.Text = "Validera FHP";
             this.cmdValidatePreassessment.UseVisualStyleBackColor = false;
             this.cmdValidatePreassessment.Visible = false;
-            this.cmdValidatePreassessment.Click += new System.EventHandler(this.cmdValidatePreassessment_Click);
             // 
             // gbSTB
             // 

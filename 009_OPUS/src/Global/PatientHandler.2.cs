@@ -3,7 +3,7 @@ namespace OPUS.Global
     using System.Data;
     using OPUS.Data.Main;
 
-    public class PatientHandler : PatientHandlerBase
+    public partial class PatientHandler : PatientHandlerBase
     {
 
         public PatientHandler()

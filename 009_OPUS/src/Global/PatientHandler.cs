@@ -13,10 +13,9 @@ namespace OPUS.Global
     /// background jobs: a standing check with a refresh of the cache, and a delayed fetch of
     /// replies for a request ID.
     /// </summary>
-    public class PatientHandler : PatientHandlerBase
+    public partial class PatientHandler : PatientHandlerBase
     {
         #region Fields...
-        private FKT.SeFKPatient _FKPatientData;
 
         private BackgroundWorker _BGWorkerGetMessage;
 
@@ -57,34 +56,10 @@ namespace OPUS.Global
             set { this._mainActor = value; }
         }
 
-        /// <summary>
-        /// Fetched on first read and cached until RefreshFKPatientData runs. It reads _mainActor
-        /// directly rather than Data, so it does not trigger the lazy creation in Data.
-        /// </summary>
-        public FKT.SeFKPatient FkPatientData
-        {
-            get
-            {
-                if (this._FKPatientData == null)
-                {
-                    DataSet ds = OpusGlobal.Instance().DentalWebService.GetSeFKPatientByActorID(this._mainActor.ActorID);
-                    this._FKPatientData = new FKT.SeFKPatient(ds);
-                }
-                return this._FKPatientData;
-            }
-        }
         #endregion Properties...
 
 
         #region Methods...
-        public void RefreshFKPatientData()
-        {
-            // Clearing first means that if the service call below throws, the field stays null and
-            // the next FkPatientData read fetches again instead of returning stale data.
-            this._FKPatientData = null;
-            this._FKPatientData = new FKT.SeFKPatient(OpusGlobal.Instance().DentalWebService.GetSeFKPatientByActorID(this._mainActor.ActorID));
-        }
-
         /// <summary>
         /// Each call creates its own worker. It is not stored, so it cannot be cancelled, and
         /// overlapping calls each raise RefreshFKPatientDataFromFKAsyncCompleted.

@@ -9,7 +9,30 @@ namespace OPUS.Main
         ValidateOnly = 5,
         AfterCheck = 6,
         PreAssessmentSTBValidateSubmit = 7,
-        LiveMode = 8
+        LiveMode = 8,
+        // The names 018's frmTVR2008 pieces use for the same modes (the same claim screen layout:
+        // SetRegularValidateSubmitGUI, SetPreAssessmentValidateSubmitGUI, SetAfterCheckGUI; New and Plan/PlanSend
+        // send the treatment date resp. the planned treatment date, as 022's facades do for RegularValidateSubmit
+        // resp. the pre-assessment modes)
+        SendAll = RegularValidateSubmit,
+        New = RegularValidateSubmit,
+        Plan = ValidatePreAssessment,
+        PlanSend = PreAssessmentValidateSubmit,
+        PreAssessmentSendAll = PreAssessmentValidateSubmit,
+        ViewForgetout = AfterCheck,
+        // new: modes frmTVR2008's pieces test that have no counterpart here (a correction opened from the
+        // correction tab, the first sent pre-assessment, the report kinds DA/AP/EU/TP, central assessment,
+        // reminder, pre-assessment opened from the claim list)
+        Correction = 9,
+        CorrectionSend = 10,
+        PA = 11,
+        AP = 12,
+        TP = 13,
+        EU = 14,
+        DA = 15,
+        CentralAssessment = 16,
+        Reminder = 17,
+        PreAssessment = 18
     }
 
     /// <summary>
@@ -37,7 +60,14 @@ namespace OPUS.Main
         PatientNotFound = 221,
         PatientNotFoundValidation = 321,
         NotEnoughABTValidation = 327,
-        NotEnoughABTSubmit = 427
+        NotEnoughABTSubmit = 427,
+        // The names 018's frmTVR2008 pieces use: getError maps 221/321 to IncorrectSubmitter and 327 to
+        // IncorrectDiagnosisCode; ResetATB_InForm reads 327 as No_ATB ("Tandvårdsbidrag går ej att använda")
+        Undefined = Unknown,
+        fkUnknown = Unknown,
+        IncorrectSubmitter = PatientNotFound,
+        IncorrectDiagnosisCode = NotEnoughABTValidation,
+        No_ATB = NotEnoughABTValidation
     }
 
     public enum FKResoponseType
@@ -66,7 +96,21 @@ namespace OPUS.Main
         PartOfSubscription = 6,
         OKByManual = 7,
         FKInternalError = 8,
-        StatusLDeclinedDueToLateSubmission = 9
+        StatusLDeclinedDueToLateSubmission = 9,
+        // The names 018's frmTVR2008 uses (GetResponseMessageText: approved, manual handling, denied,
+        // technical error, the status-L text; GetMessage: an accepted answer is not fetched again)
+        Undefined = None,
+        Approved = OK,
+        Accepted = OK,
+        Subscribed = PartOfSubscription,
+        Processed = ManualHandling,
+        Denied = NotOk,
+        Error = TechnicalError,
+        Submitted = StatusLDeclinedDueToLateSubmission,
+        // new: frmTVR2008 shows a "d" row as sent ("Skickad") while the claim's result is Sent, and treats
+        // AcceptedWithSuspicion as an accepted answer; neither stands here
+        Sent = 10,
+        AcceptedWithSuspicion = 11
     }
 
     public enum FKRfrStatus
@@ -98,7 +142,17 @@ namespace OPUS.Main
         None = 0,
         Saved = 1,
         Submitted = 2,
-        SavedAsTVR = 3
+        SavedAsTVR = 3,
+        // The names 018's frmTVR2008 pieces use: a claim without pre-assessment (None/NoValue/New), a sent
+        // pre-assessment request (Sent, as SeClaimMessage.SaveDataAsPreAssessmentRequest sets Submitted), a
+        // pre-assessment whose claim record is created (Connected in the V7/V8 copies, Cancelled in V2-V6)
+        NoValue = None,
+        New = None,
+        Sent = Submitted,
+        Connected = SavedAsTVR,
+        Cancelled = SavedAsTVR,
+        // new: a denied pre-assessment, whose row frmTVR2008.SaveClaim_V8 reuses
+        Denied = 4
     }
 
     public enum ReportAlternateType

@@ -28,6 +28,30 @@ namespace OPUS.BusinessLogic.Enums
         Version4 = VersionFKInterface2b_2,
         Version5 = VersionFKInterface2b_3,
         Version6 = VersionFKInterface2b_5,
-        Version7 = VersionFKInterface2b_8
+        Version7 = VersionFKInterface2b_8,
+        // The names of 018's frmTVR2008 pieces, each dispatching to the web methods _V2 .. _V8 as the names above:
+        // release dates (SuperValidateTVR), interface numbers (SendPreAssessmentClaimRequest) and the FK
+        // interface releases (TandenGetMessage)
+        V2008_03 = VersionFKInterface2ab_1,
+        V2008_09 = VersionFKInterface2ab_2,
+        V2010_03 = VersionFKInterface2b_1,
+        V2012_10 = VersionFKInterface2b_2,
+        V2014_02 = VersionFKInterface2b_3,
+        V2018_04 = VersionFKInterface2b_5,
+        V2023_01 = VersionFKInterface2b_8,
+        V08_00 = VersionFKInterface2ab_1,
+        V09_00 = VersionFKInterface2ab_2,
+        V10_00 = VersionFKInterface2b_1,
+        V11_00 = VersionFKInterface2b_2,
+        V12_00 = VersionFKInterface2b_3,
+        V13_00 = VersionFKInterface2b_5,
+        V14_00 = VersionFKInterface2b_8,
+        FKServiceVersionFi52 = VersionFKInterface2ab_1,
+        FKServiceVersionFi521SP1 = VersionFKInterface2ab_2,
+        FKServiceVersionFi524SP1 = VersionFKInterface2b_1,
+        FKServiceVersionFi4250 = VersionFKInterface2b_2,
+        FKServiceVersionFi610 = VersionFKInterface2b_3,
+        FKServiceVersionFi74 = VersionFKInterface2b_5,
+        FKServiceVersionFi80 = VersionFKInterface2b_8
     }
 }

@@ -561,6 +561,19 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public partial class ValidateClaimResponse5Type : ResponseType {
+        private bool preassessmentflagField;
+
+        // set by 018 frmTVR2008's empty responses (GetEmptyResponseType_V7/_V8), as in the V6 schema
+        [System.Xml.Serialization.XmlElementAttribute("pre-assessment-flag")]
+        public bool preassessmentflag {
+            get {
+                return this.preassessmentflagField;
+            }
+            set {
+                this.preassessmentflagField = value;
+            }
+        }
+
         private decimal claimamountField;
         
         private ValidateClaimItemResult5Type[] itemresultField;

@@ -1,0 +1,33 @@
+// Designer statements that wire handlers which wait in frmTVR2008.Waiting.cs (left out): moved unchanged out of
+// frmTVR2008.2.Designer.cs InitializeComponent; each goes back to its place as its handler joins. Left out of the build.
+namespace OPUS.UI.Dental
+{
+    partial class frmTVR2008
+    {
+        private void WaitingHandlers_frmTVR2008_2_Designer_cs()
+        {
+            // frmTVR2008.2.Designer.cs line 299
+            this.btnEditNotes.Click += new System.EventHandler(this.btnEditNotes_Click);
+            // frmTVR2008.2.Designer.cs line 667
+            this.cmdSave.Click += new System.EventHandler(this.cmdSave_Click);
+            // frmTVR2008.2.Designer.cs line 681
+            this.cmdSavePreassessment.Click += new System.EventHandler(this.cmdSavePreassessment_Click);
+            // frmTVR2008.2.Designer.cs line 876
+            this.btnFKFileStatusInfo.Click += new System.EventHandler(this.btnFKFileStatusInfo_Click);
+            // frmTVR2008.2.Designer.cs line 910
+            this.btnAttachment.Click += new System.EventHandler(this.btnAttachment_Click);
+            // frmTVR2008.2.Designer.cs line 923
+            this.cmdGetMessage.Click += new System.EventHandler(this.cmdGetMessage_Click);
+            // frmTVR2008.2.Designer.cs line 936
+            this.cmdSuperValidateTVR.Click += new System.EventHandler(this.cmdSuperValidateTVR_Click);
+            // frmTVR2008.2.Designer.cs line 949
+            this.btnSubmitClaim.Click += new System.EventHandler(this.btnSubmitClaim_Click);
+            // frmTVR2008.2.Designer.cs line 962
+            this.btnValidateRequest.Click += new System.EventHandler(this.btnValidateRequest_Click);
+            // frmTVR2008.2.Designer.cs line 976
+            this.cmdSubmitPreassessment.Click += new System.EventHandler(this.cmdSubmitPreassessment_Click);
+            // frmTVR2008.2.Designer.cs line 990
+            this.cmdValidatePreassessment.Click += new System.EventHandler(this.cmdValidatePreassessment_Click);
+        }
+    }
+}

@@ -1,0 +1,3417 @@
+// Members of frmTVR2008 that wait, moved unchanged out of the pieces that build (each marked with its piece and first
+// error); left out of the build. They wait for: the UISeTVR2008 Tanden members (ValidateRequest_V2..V8,
+// TandenSaveClaimRequest_V3/_V4, TandenSubmitAndSaveClaimRequest_V4/_V8, TandenPreAssessmentClaimRequest_V4/_V6/_V7,
+// ProcessClaimResponses_*, TandenGetMessage_V5) in the left-out .Tanden.Waits pieces; 007's compensation sum
+// (_objService.GetDentalCompensationSumTVR2008: IClassicService.Forms.cs and Service.Forms.vb are left out);
+// DentalWebService.CountPreviousClaims_V4; the SIO validation client (_sioValdationResponse), frmEditTVRNotes and
+// RefreshFKFileStatusInfo, which stand nowhere; or for members here. Members marked "written" are frmTVR2008.Written.cs's
+// handlers of the designer's buttons, which dispatch to waiting members.
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Windows.Forms;
+using OPUS.Main;
+using OPUS.BusinessLogic.Enums;
+using OPUS.UI.General;
+using System.Drawing;
+using OPUS.BusinessLogic.Controllers;
+using System.Data;
+using OPUS.BusinessLogic.Helpers;
+using OPUS.BusinessLogic.DA;
+using System.Data.SqlClient;
+using OPUS.General;
+using OPUS.Global;
+using OPUS.Data;
+using OPUS.UI.Dental;
+using OPUS.BusinessLogic.Migrated.OPUS.Data.Dental;
+using OPUS.BusinessLogic.Extensions;
+using OPUS.BusinessLogic;
+using OPUS.DataAccess;
+using OPUS.DataAccess.Dental.TandenV2;
+using OPUS.DataAccess.Dental.TandenV3;
+using OPUS.DataAccess.Dental.TandenV4;
+using OPUS.DataAccess.Dental.TandenV5;
+using OPUS.DataAccess.Dental.TandenV6;
+using OPUS.DataAccess.Dental.TandenV7;
+using OPUS.DataAccess.Dental.TandenV8;
+using OPUS.BusinessLogic.Migrated.OPUS.Data;
+using OPUS.BusinessLogic.Coordinators;
+using OPUS.BusinessLogic.EventArg.OpenView;
+using OPUS.Data.Main;
+using OPUS.UI.Dental.Services;
+using FKClaimMode = OPUS.Main.FKClaimMode;
+using FKErrorResponseCode = OPUS.Main.FKErrorResponseCode;
+using FKResponseResultType = OPUS.Main.FKResponseResultType;
+namespace OPUS.UI.Dental
+{
+    public partial class frmTVR2008 : OPUS.UI.General.frmBase
+    {
+        // from frmTVR2008.2.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenPreAssessmentClaimRequest_V4' and n
+        /// <summary>
+        /// Same flow as version 3 but with the V4 validated save and V4 send call.
+        /// </summary>
+        private void SendPreAssessmentClaimRequest_V4(ref frmSynchronousStatusInfo infoFrm)
+        {
+            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
+            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+            if (_claim.HasClaim)
+            {
+                int? teethCount = null;
+                if (txtTeethCount.Enabled)
+                    teethCount = int.Parse(txtTeethCount.Text);
+                int? untreatedTeethCount = null;
+                if (txtUntreatedTeethCount.Enabled)
+                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
+
+                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    SaveValidatedPreassessmentRequest_V4();
+                }
+                if (_claim.SeClaimMessageID > 0)
+                {
+                    infoFrm.Show();
+                    Application.DoEvents();
+                    DataSet resultSet = _claim.dsTVR;
+                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V4(orgNo, ref resultSet);
+                    _claim.dsTVR = resultSet;
+                    infoFrm.Close();
+                    if (tcOutId != Guid.Empty)
+                    {
+                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
+                    }
+                }
+                SetButtonsAndText();
+                _dialogResult = DialogResult.OK;
+            }
+        }
+
+        // from frmTVR2008.2.2.cs: CS1061 'DentalWebService' does not contain a definition for 'CountPreviousClaims_V4' and no acces
+        /// <summary>
+        /// Version 4 of the claim submission; the steps and stop conditions are the same as version
+        /// 2, with V4 service calls and claimResponse4Type.
+        /// </summary>
+        private void SubmitClaim_V4(ref frmSynchronousStatusInfo frm)
+        {
+            DialogResult dlgReturn = DialogResult.Cancel;
+            if (!_claim.HasClaim)
+                return;
+
+            if (!Check14DayRule()) return;
+
+            string personalNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+            int clinicId = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+            DateTime fromDate = DateTime.Now;
+
+            if (_claim.CreatedDate > DateTime.MinValue)
+            {
+                fromDate = _claim.CreatedDate;
+                if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+                    personalNo = _claim.FirstClaimRow["PatientID"].ToString();
+                if (_claim.ClinicID > 0)
+                    clinicId = _claim.ClinicID;
+            }
+
+            if (_opusGlb.DentalWebService.CountPreviousClaims_V4(clinicId, personalNo, fromDate, true) > 0)
+            {
+                UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan du kan fortsätta!");
+                return;
+            }
+
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+            if ((_claim.SeClaimMessageID <= 0))
+            {
+                _claim.SetAdded(true, false, true, true);
+                if (claimResponse4Type == null)
+                {
+                    decimal tmp = default(decimal);
+                    claimResponse4Type = GetEmptyResponseType_V4(CalculateEstimatedAmount(ref tmp));
+                }
+                SaveValidatedClaimRequest_V4(true, false);
+            }
+            if (_claim.SeClaimMessageID > 0)
+            {
+                frm.Show();
+                string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+                DataSet resultSet = _claim.dsTVR;
+                dlgReturn = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V4(orgNo, ref resultSet);
+                _claim.dsTVR = resultSet;
+                frm.Close();
+            }
+            if (dlgReturn == DialogResult.Yes)
+            {
+                UserMessage.ShowInformation(this, "Ersättningsbegäran är skickad till FK");
+                _opusGlb.AuditAddRecord(null, new OpusAuditEventArgs(_opusGlb.ActiveEmployee.ActorID, _opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveCustomer.ActorID, AuditTable.FunctionCall, 0, 0, AuditType.Unspecified, AuditEvent.OpusPrint_TVR_PatienID, AuditSeverity.Normal, "Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), false));
+            }
+            SetButtonsAndText();
+            _dialogResult = DialogResult.OK;
+
+        }
+
+        // from frmTVR2008.2.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenPreAssessmentClaimRequest_V7' and n
+        /// <summary>
+        /// Same flow as version 3 but with the V7 validated save and V7 send call.
+        /// </summary>
+        private void SendPreAssessmentClaimRequest_V7(ref frmSynchronousStatusInfo infoFrm)
+        {
+            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
+            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+            if (_claim.HasClaim)
+            {
+                int? teethCount = null;
+                if (txtTeethCount.Enabled)
+                    teethCount = int.Parse(txtTeethCount.Text);
+                int? untreatedTeethCount = null;
+                if (txtUntreatedTeethCount.Enabled)
+                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
+
+                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    SaveValidatedPreassessmentRequest_V7();
+                }
+                if (_claim.SeClaimMessageID > 0)
+                {
+                    infoFrm.Show();
+                    Application.DoEvents();
+                    DataSet resultSet = _claim.dsTVR;
+                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V7(orgNo, ref resultSet);
+                    _claim.dsTVR = resultSet;
+                    infoFrm.Close();
+                    if (tcOutId != Guid.Empty)
+                    {
+                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
+                    }
+                }
+                SetButtonsAndText();
+                _dialogResult = DialogResult.OK;
+            }
+        }
+
+        // from frmTVR2008.2.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenPreAssessmentClaimRequest_V6' and n
+        /// <summary>
+        /// Same flow as version 3 but with the V6 validated save and V6 send call.
+        /// </summary>
+        private void SendPreAssessmentClaimRequest_V6(ref frmSynchronousStatusInfo infoFrm)
+        {
+            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
+            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+            if (_claim.HasClaim)
+            {
+                int? teethCount = null;
+                if (txtTeethCount.Enabled)
+                    teethCount = int.Parse(txtTeethCount.Text);
+                int? untreatedTeethCount = null;
+                if (txtUntreatedTeethCount.Enabled)
+                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
+
+                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    SaveValidatedPreassessmentRequest_V6();
+                }
+                if (_claim.SeClaimMessageID > 0)
+                {
+                    infoFrm.Show();
+                    Application.DoEvents();
+                    DataSet resultSet = _claim.dsTVR;
+                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V6(orgNo, ref resultSet);
+                    _claim.dsTVR = resultSet;
+                    infoFrm.Close();
+                    if (tcOutId != Guid.Empty)
+                    {
+                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
+                    }
+                }
+                SetButtonsAndText();
+                _dialogResult = DialogResult.OK;
+            }
+        }
+
+        // from frmTVR2008.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ValidateRequest_V8' and no accessible ext
+        /// <summary>
+        /// Same steps as V7, against version 8, with response type ValidateClaimResponse6Type.
+        /// </summary>
+        private Boolean ValidateRequest_V8(Boolean showContinueMessage, Boolean showValidatedOkMsg)
+        {
+            claimResponse6Type_V8 = null;
+            FKErrorResponseCode errorResponseCode = FKErrorResponseCode.fkUnknown;
+
+            decimal opusEstClaimAmount = 0;
+            decimal totSelectedAmount = 0;
+
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+
+            this.ttxtFKHighCostAmount.Text = "";
+
+            try
+            {
+                Boolean claimValidated = true;
+                Int32 atbUsageCount = 0;
+                Decimal atbAmount = 0;
+                Decimal stbAmount = 0;
+                Int32 stbCause = 0;
+                Boolean IsEsbFlagUsed = false;
+                int totalTeethCount = 0;
+                int untreatedTeethCount = 0;
+                Boolean IsHighcostResetflag = false;
+                Boolean IsPlannedTreatmentDate = false;
+                DateTime dPlannedTreatmentDate = DateTime.Now;
+
+                // Kontrollerar om samtliga behandlingar passerar FK:s regler för tidigast debitering
+                if (!Check14DayRule())
+                    return false;
+
+                if (_claimMode == FKClaimMode.Correction)
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat från fliken Korrigering
+
+                if (_claimMode == FKClaimMode.New)
+                {
+                    // Uppdaterar ClaimAmount för egen beräknat belopp
+                    opusEstClaimAmount = this.CalculateEstimatedAmount(ref totSelectedAmount);
+                    _claim.OpusClaimAmountResult = opusEstClaimAmount;
+
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat från fliken Korrigering
+
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    if (this.txtTeethCount.Enabled || this.txtUntreatedTeethCount.Enabled)
+                    {
+                        IsEsbFlagUsed = true;
+                        // Both fields are parsed if either one is enabled. Empty or non-numeric
+                        // text throws a FormatException that the catch does not handle.
+                        totalTeethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+
+                if (this.chkHighcostResetflag.Checked)
+                {
+                    IsHighcostResetflag = true;
+                }
+
+                if (_claimMode == FKClaimMode.Plan ||
+                    _claimMode == FKClaimMode.PlanSend ||
+                    _claimMode == FKClaimMode.Correction ||
+                    _claimMode == FKClaimMode.CorrectionSend)
+                {
+                    IsPlannedTreatmentDate = true;
+                    dPlannedTreatmentDate = this.dtpPlannedTreatmentDate.Value;
+                }
+                else
+                {
+                    this.txtOpusHighCostAmount.Text = "används ej";
+                }
+
+                FilterSelectedRows_V2();
+
+                // Uppdatera kostnden för FK
+                if (!_ph.FkPatientData.LastCheckedDate.HasValue)
+                {
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                }
+                else
+                {
+                    this.lblFKHighCostAmount.Text = string.Format("FK ({0})", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+
+                // Hämta uppgifter
+                atbUsageCount = GetATBUsageCount();
+                atbAmount = GetATBAmount();
+                stbAmount = GetSTBAmount();
+                stbCause = GetSTBCause();
+
+                // Validera td-rader
+                if (this._claim.HasTreatments)
+                {
+                    Object dResponse = this._uiTVR2008Dental.ValidateRequest_V8(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // This compares the exact type. Any other response leaves
+                    // claimResponse6Type_V8 null.
+                    if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV8.ValidateClaimResponse6Type))
+                    {
+                        claimResponse6Type_V8 = (OPUS.DataAccess.Dental.TandenV8.ValidateClaimResponse6Type)dResponse;
+                    }
+
+                    if (_claimMode == FKClaimMode.New)
+                    {
+                        SetClaimResponseIfNull_V8(totSelectedAmount, errorResponseCode);
+                    }
+
+                    // As in V7, outside New mode this stores 0 because no estimate was calculated.
+                    _claim.ClaimAmountResult = opusEstClaimAmount;
+
+                    if (claimResponse6Type_V8 != null)
+                        claimResponse6Type_V8.claimamount = opusEstClaimAmount;
+
+                    // Kolla så status inte är underkänd
+                    if (claimValidated)
+                        claimValidated = IsClaimFullyApproved();
+                }
+                else
+                {
+                    claimValidated = false;
+                }
+
+                return claimValidated;
+            }
+            catch (OpusException opusException)
+            {
+                errorResponseCode = getError(ref opusException);
+                base.HandleError(opusException);
+                return false;
+            }
+            finally
+            {
+                // Runs on every exit in New mode, with the error code from the catch if an
+                // OpusException was caught.
+                if (_claimMode == FKClaimMode.New)
+                {
+                    SetClaimResponseIfNull_V8(totSelectedAmount, errorResponseCode);
+                }
+
+                SetButtonsAndText();
+                fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
+            }
+        }
+
+        // from frmTVR2008.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ValidateRequest_V7' and no accessible ext
+        /// <summary>
+        /// Same steps as V6, against version 7, with response type ValidateClaimResponse5Type.
+        /// </summary>
+        private Boolean ValidateRequest_V7(Boolean showContinueMessage, Boolean showValidatedOkMsg)
+        {
+            claimResponse5Type_V7 = null;
+            FKErrorResponseCode errorResponseCode = FKErrorResponseCode.fkUnknown;
+
+            decimal opusEstClaimAmount = 0;
+            decimal totSelectedAmount = 0;
+
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+
+            this.ttxtFKHighCostAmount.Text = "";
+
+            try
+            {
+                Boolean claimValidated = true;
+                Int32 atbUsageCount = 0;
+                Decimal atbAmount = 0;
+                Decimal stbAmount = 0;
+                Int32 stbCause = 0;
+                Boolean IsEsbFlagUsed = false;
+                int totalTeethCount = 0;
+                int untreatedTeethCount = 0;
+                Boolean IsHighcostResetflag = false;
+                Boolean IsPlannedTreatmentDate = false;
+                DateTime dPlannedTreatmentDate = DateTime.Now;
+
+                // Kontrollerar om samtliga behandlingar passerar FK:s regler för tidigast debitering
+                if (!Check14DayRule())
+                    return false;
+
+                if (_claimMode == FKClaimMode.Correction)
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat från fliken Korrigering
+
+                if (_claimMode == FKClaimMode.New)
+                {
+                    // Uppdaterar ClaimAmount för egen beräknat belopp
+                    opusEstClaimAmount = this.CalculateEstimatedAmount(ref totSelectedAmount);
+                    _claim.OpusClaimAmountResult = opusEstClaimAmount;
+
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat från fliken Korrigering
+
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    if (this.txtTeethCount.Enabled || this.txtUntreatedTeethCount.Enabled)
+                    {
+                        IsEsbFlagUsed = true;
+                        // Both fields are parsed if either one is enabled. Empty or non-numeric
+                        // text throws a FormatException that the catch does not handle.
+                        totalTeethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+
+                if (this.chkHighcostResetflag.Checked)
+                {
+                    IsHighcostResetflag = true;
+                }
+
+                if (_claimMode == FKClaimMode.Plan ||
+                    _claimMode == FKClaimMode.PlanSend ||
+                    _claimMode == FKClaimMode.Correction ||
+                    _claimMode == FKClaimMode.CorrectionSend)
+                {
+                    IsPlannedTreatmentDate = true;
+                    dPlannedTreatmentDate = this.dtpPlannedTreatmentDate.Value;
+                }
+                else
+                {
+                    this.txtOpusHighCostAmount.Text = "används ej";
+                }
+
+                FilterSelectedRows_V2();
+
+                // Uppdatera kostnden för FK
+                if (!_ph.FkPatientData.LastCheckedDate.HasValue)
+                {
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                }
+                else
+                {
+                    this.lblFKHighCostAmount.Text = string.Format("FK ({0})", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+
+                // Hämta uppgif
+                atbUsageCount = GetATBUsageCount();
+                atbAmount = GetATBAmount();
+                stbAmount = GetSTBAmount();
+                stbCause = GetSTBCause();
+
+                // Validera td-rader
+                if (this._claim.HasTreatments)
+                {
+                    Object dResponse = this._uiTVR2008Dental.ValidateRequest_V7(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // This compares the exact type. Any other response leaves
+                    // claimResponse5Type_V7 null.
+                    if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV7.ValidateClaimResponse5Type))
+                    {
+                        claimResponse5Type_V7 = (OPUS.DataAccess.Dental.TandenV7.ValidateClaimResponse5Type)dResponse;
+                    }
+
+                    if (_claimMode == FKClaimMode.New)
+                    {
+                        SetClaimResponseIfNull_V7(totSelectedAmount, errorResponseCode);
+                    }
+
+                    // As in V6, the own estimate replaces the service's amount. Outside New mode
+                    // that value is 0.
+                    _claim.ClaimAmountResult = opusEstClaimAmount;
+
+                    // The null check lets this version continue when the response was of another
+                    // type.
+                    if (claimResponse5Type_V7 != null)
+                        claimResponse5Type_V7.claimamount = opusEstClaimAmount;
+
+                    // Kolla så status inte är underkänd
+                    if (claimValidated)
+                        claimValidated = IsClaimFullyApproved();
+                }
+                else
+                {
+                    claimValidated = false;
+                }
+
+                return claimValidated;
+            }
+            catch (OpusException opusException)
+            {
+                errorResponseCode = getError(ref opusException);
+                base.HandleError(opusException);
+                return false;
+            }
+            finally
+            {
+                // Runs on every exit in New mode, with the error code from the catch if an
+                // OpusException was caught.
+                if (_claimMode == FKClaimMode.New)
+                {
+                    SetClaimResponseIfNull_V7(totSelectedAmount, errorResponseCode);
+                }
+
+                SetButtonsAndText();
+                fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
+            }
+        }
+
+        // from frmTVR2008.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ValidateRequest_V6' and no accessible ext
+        /// <summary>
+        /// Same steps as V5, against version 6. The amount kept is this form's own estimate, not
+        /// the service's.
+        /// </summary>
+        private Boolean ValidateRequest_V6(Boolean showContinueMessage, Boolean showValidatedOkMsg)
+        {
+            claimResponse4Type_V6 = null;
+            FKErrorResponseCode errorResponseCode = FKErrorResponseCode.fkUnknown;
+
+            decimal opusEstClaimAmount = 0;
+            decimal totSelectedAmount = 0;
+
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+
+            this.ttxtFKHighCostAmount.Text = "";
+
+            try
+            {
+                Boolean claimValidated = true;
+                Int32 atbUsageCount = 0;
+                Decimal atbAmount = 0;
+                Decimal stbAmount = 0;
+                Int32 stbCause = 0;
+                Boolean IsEsbFlagUsed = false;
+                int totalTeethCount = 0;
+                int untreatedTeethCount = 0;
+                Boolean IsHighcostResetflag = false;
+                Boolean IsPlannedTreatmentDate = false;
+                DateTime dPlannedTreatmentDate = DateTime.Now;
+
+                // Kontrollerar om samtliga behandlingar passerar FK:s regler för tidigast debitering
+                if (!Check14DayRule())
+                    return false;
+
+                if (_claimMode == FKClaimMode.Correction)
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat från fliken Korrigering
+
+                if (_claimMode == FKClaimMode.New)
+                {
+                    // Uppdaterar ClaimAmount för egen beräknat belopp
+                    opusEstClaimAmount = this.CalculateEstimatedAmount(ref totSelectedAmount);
+                    _claim.OpusClaimAmountResult = opusEstClaimAmount;
+
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat från fliken Korrigering
+
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    if (this.txtTeethCount.Enabled || this.txtUntreatedTeethCount.Enabled)
+                    {
+                        IsEsbFlagUsed = true;
+                        // Both fields are parsed if either one is enabled. Empty or non-numeric
+                        // text throws a FormatException that the catch does not handle.
+                        totalTeethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+
+                if (this.chkHighcostResetflag.Checked)
+                {
+                    IsHighcostResetflag = true;
+                }
+
+                if (_claimMode == FKClaimMode.Plan ||
+                    _claimMode == FKClaimMode.PlanSend ||
+                    _claimMode == FKClaimMode.Correction ||
+                    _claimMode == FKClaimMode.CorrectionSend)
+                {
+                    IsPlannedTreatmentDate = true;
+                    dPlannedTreatmentDate = this.dtpPlannedTreatmentDate.Value;
+                }
+                else
+                {
+                    this.txtOpusHighCostAmount.Text = "används ej";
+                }
+
+                FilterSelectedRows_V2();
+
+                // Uppdatera kostnden för FK
+                if (!_ph.FkPatientData.LastCheckedDate.HasValue)
+                {
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                }
+                else
+                {
+                    this.lblFKHighCostAmount.Text = string.Format("FK ({0})", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+
+                // Hämta uppgif
+                atbUsageCount = GetATBUsageCount();
+                atbAmount = GetATBAmount();
+                stbAmount = GetSTBAmount();
+                stbCause = GetSTBCause();
+
+                // Validera td-rader
+                if (this._claim.HasTreatments)
+                {
+                    Object dResponse = this._uiTVR2008Dental.ValidateRequest_V6(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // This compares the exact type. Any other response leaves
+                    // claimResponse4Type_V6 null.
+                    if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV6.ValidateClaimResponse4Type))
+                    {
+                        claimResponse4Type_V6 = (OPUS.DataAccess.Dental.TandenV6.ValidateClaimResponse4Type)dResponse;
+                    }
+
+                    if (_claimMode == FKClaimMode.New)
+                    {
+                        SetClaimResponseIfNull_V6(totSelectedAmount, errorResponseCode);
+                    }
+
+                    // The amount kept is this form's own estimate, and it replaces the service's
+                    // amount in both _claim and the response. Outside New mode the estimate is
+                    // never calculated, so both become 0.
+                    _claim.ClaimAmountResult = opusEstClaimAmount;
+                    claimResponse4Type_V6.claimamount = opusEstClaimAmount;
+
+                    // Kolla så status inte är underkänd
+                    if (claimValidated)
+                        claimValidated = IsClaimFullyApproved();
+                }
+                else
+                {
+                    claimValidated = false;
+                }
+
+                return claimValidated;
+            }
+            catch (OpusException opusException)
+            {
+                errorResponseCode = getError(ref opusException);
+                base.HandleError(opusException);
+                return false;
+            }
+            finally
+            {
+                // Runs on every exit in New mode, with the error code from the catch if an
+                // OpusException was caught.
+                if (_claimMode == FKClaimMode.New)
+                {
+                    SetClaimResponseIfNull_V6(totSelectedAmount, errorResponseCode);
+                }
+
+                SetButtonsAndText();
+                fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
+            }
+        }
+
+        // from frmTVR2008.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ValidateRequest_V5' and no accessible ext
+        /// <summary>
+        /// Same steps as V4, against version 5. The final approval goes through
+        /// IsClaimFullyApproved, which fails unvalidated claims and passes pre-assessed ones.
+        /// </summary>
+        private Boolean ValidateRequest_V5(Boolean showContinueMessage, Boolean showValidatedOkMsg)
+        {
+            claimResponse4Type_V5 = null;
+            FKErrorResponseCode errorResponseCode = FKErrorResponseCode.fkUnknown;
+
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+
+            this.ttxtFKHighCostAmount.Text = "";
+
+            decimal opusEstClaimAmount = 0;
+            decimal totSelectedAmount = 0;
+            try
+            {
+                Boolean claimValidated = true;
+                Int32 atbUsageCount = 0;
+                Decimal atbAmount = 0;
+                Decimal stbAmount = 0;
+                Int32 stbCause = 0;
+                Boolean IsEsbFlagUsed = false;
+                int totalTeethCount=0;
+                int untreatedTeethCount=0;
+                Boolean IsHighcostResetflag = false;
+                Boolean IsPlannedTreatmentDate = false;
+                DateTime dPlannedTreatmentDate= DateTime.Now;
+
+                // Kontrollerar om samtliga behandlingar passerar FK:s regler för tidigast debitering
+                if (!Check14DayRule())
+                    return false;
+
+                if (_claimMode == FKClaimMode.Correction)
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                if (_claimMode == FKClaimMode.New)
+                {
+                    // Uppdaterar ClaimAmount för egen beräknat belopp
+                    opusEstClaimAmount = this.CalculateEstimatedAmount(ref totSelectedAmount);
+                    _claim.OpusClaimAmountResult = opusEstClaimAmount;
+
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    if (this.txtTeethCount.Enabled || this.txtUntreatedTeethCount.Enabled)
+                    {
+                        IsEsbFlagUsed = true;
+                        // Both fields are parsed if either one is enabled. Empty or non-numeric
+                        // text throws a FormatException that the catch does not handle.
+                        totalTeethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+
+                if (this.chkHighcostResetflag.Checked)
+                {
+                    IsHighcostResetflag = true;
+                }
+
+                if (_claimMode == FKClaimMode.Plan || 
+                    _claimMode == FKClaimMode.PlanSend || 
+                    _claimMode == FKClaimMode.Correction || 
+                    _claimMode == FKClaimMode.CorrectionSend)
+                {
+                    IsPlannedTreatmentDate = true;
+                    dPlannedTreatmentDate = this.dtpPlannedTreatmentDate.Value;
+                }
+                else
+                {
+                    this.txtOpusHighCostAmount.Text = "används ej";
+                }
+                
+                FilterSelectedRows_V2();
+
+                // Uppdatera kostnden för FK
+                if (!_ph.FkPatientData.LastCheckedDate.HasValue)
+                {
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                }
+                else
+                {
+                    this.lblFKHighCostAmount.Text = string.Format("FK ({0})", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+
+                // Hämta uppgif
+                atbUsageCount = GetATBUsageCount();
+                atbAmount = GetATBAmount();
+                stbAmount = GetSTBAmount();
+                stbCause = GetSTBCause();
+
+                // Validera td-rader
+                if (this._claim.HasTreatments)
+                {
+                    Object dResponse = this._uiTVR2008Dental.ValidateRequest_V5(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // This compares the exact type. Any other response leaves
+                    // claimResponse4Type_V5 null.
+                    if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type))
+                    {
+                        claimResponse4Type_V5 = (OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type)dResponse;
+                    }
+
+                    if (_claimMode == FKClaimMode.New)
+                    {
+                        if (claimResponse4Type_V5 != null)
+                        {
+                            decimal fkAmount = decimal.Parse(claimResponse4Type_V5.claimamount.ToString().Replace(".", ","));
+                            decimal opusAmount = decimal.Parse(opusEstClaimAmount.ToString().Replace(".", ","));
+                        }
+                        SetClaimResponseIfNull_V5(totSelectedAmount, errorResponseCode);
+                    }
+
+                    // If the service returns an amount of zero, the earlier ClaimAmountResult is
+                    // kept.
+                    if (claimResponse4Type_V5.claimamount != 0)
+                    {
+                        _claim.ClaimAmountResult = claimResponse4Type_V5.claimamount;
+                    }
+
+                    // Kolla så status inte är underkänd
+                    if (claimValidated)
+                        claimValidated = IsClaimFullyApproved();
+                }
+                else
+                {
+                    claimValidated = false;
+                }
+
+                return claimValidated;
+            }
+            catch (OpusException opusException)
+            {
+                errorResponseCode = getError(ref opusException);
+                base.HandleError(opusException);
+                return false;
+            }
+            finally
+            {
+                // Runs on every exit in New mode, with the error code from the catch if an
+                // OpusException was caught.
+                if (_claimMode == FKClaimMode.New)
+                {
+                    SetClaimResponseIfNull_V5(totSelectedAmount, errorResponseCode);
+                }
+                
+                SetButtonsAndText();
+                fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
+            }
+        }
+
+        // from frmTVR2008.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ValidateRequest_V4' and no accessible ext
+        /// <summary>
+        /// Same steps as ValidateRequest_V3, against version 4. The response is stored in
+        /// claimResponse4Type.
+        /// </summary>
+        private Boolean ValidateRequest_V4(Boolean showContinueMessage, Boolean showValidatedOkMsg)
+        {
+            claimResponse4Type = null;
+            FKErrorResponseCode errorResponseCode = FKErrorResponseCode.fkUnknown;
+
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+
+            this.ttxtFKHighCostAmount.Text = "";
+
+            decimal opusEstClaimAmount = 0;
+            decimal totSelectedAmount = 0;
+            try
+            {
+                Boolean claimValidated = true;
+                Int32 atbUsageCount = 0;
+                Decimal atbAmount = 0;
+                Decimal stbAmount = 0;
+                Int32 stbCause = 0;
+                Boolean IsEsbFlagUsed = false;
+                int totalTeethCount=0;
+                int untreatedTeethCount=0;
+                Boolean IsHighcostResetflag = false;
+                Boolean IsPlannedTreatmentDate = false;
+                DateTime dPlannedTreatmentDate= DateTime.Now;
+
+                // Kontrollerar om samtliga behandlingar passerar FK:s regler för tidigast debitering
+                if (!Check14DayRule())
+                    return false;
+
+                if (_claimMode == FKClaimMode.Correction)
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                if (_claimMode == FKClaimMode.New)
+                {
+                    // Uppdaterar ClaimAmount för egen beräknat belopp
+                    opusEstClaimAmount = this.CalculateEstimatedAmount(ref totSelectedAmount);
+                    _claim.OpusClaimAmountResult = opusEstClaimAmount;
+
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    if (this.txtTeethCount.Enabled || this.txtUntreatedTeethCount.Enabled)
+                    {
+                        IsEsbFlagUsed = true;
+                        // Both fields are parsed if either one is enabled. Empty or non-numeric
+                        // text throws a FormatException that the catch does not handle.
+                        totalTeethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+
+                if (this.chkHighcostResetflag.Checked)
+                {
+                    IsHighcostResetflag = true;
+                }
+
+                if (_claimMode == FKClaimMode.Plan || 
+                    _claimMode == FKClaimMode.PlanSend || 
+                    _claimMode == FKClaimMode.Correction || 
+                    _claimMode == FKClaimMode.CorrectionSend)
+                {
+                    IsPlannedTreatmentDate = true;
+                    dPlannedTreatmentDate = this.dtpPlannedTreatmentDate.Value;
+                }
+                else
+                {
+                    this.txtOpusHighCostAmount.Text = "används ej";
+                }
+                
+                FilterSelectedRows_V2();
+
+                // Uppdatera kostnden för FK
+                if (!_ph.FkPatientData.LastCheckedDate.HasValue)
+                {
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                }
+                else
+                {
+                    this.lblFKHighCostAmount.Text = string.Format("FK ({0})", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+
+                // Hämta uppgifter
+                atbUsageCount = GetATBUsageCount();
+                atbAmount = GetATBAmount();
+                stbAmount = GetSTBAmount();
+                stbCause = GetSTBCause();
+
+                // Validera td-rader
+                if (this._claim.HasTreatments)
+                {
+                    Object dResponse = this._uiTVR2008Dental.ValidateRequest_V4(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // This compares the exact type. A derived type or any other object leaves
+                    // claimResponse4Type null.
+                    if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type))
+                    {
+                        claimResponse4Type = (OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type)dResponse;
+                    }
+
+                    if (_claimMode == FKClaimMode.New)
+                    {
+                        if (claimResponse4Type != null)
+                        {
+                            decimal fkAmount = decimal.Parse(claimResponse4Type.claimamount.ToString().Replace(".", ","));
+                            decimal opusAmount = decimal.Parse(opusEstClaimAmount.ToString().Replace(".", ","));
+                        }
+                        SetClaimResponseIfNull_V4(totSelectedAmount, errorResponseCode);
+                    }
+
+                    // If the service returns an amount of zero, the earlier ClaimAmountResult is
+                    // kept.
+                    if (claimResponse4Type.claimamount != 0)
+                    {
+                        _claim.ClaimAmountResult = claimResponse4Type.claimamount;
+                    }
+
+                    // Kolla så status inte är underkänd
+                    if (claimValidated)
+                    {
+                        // As in V3, a claim that is not validated skips the "D" check and stays
+                        // approved.
+                        if (_claim.HasClaim && _claim.HasTreatments && _claim.Validated)
+                        {
+                            if (_claim.Treatments.Any(t => (t.ValidationResult != null && t.ValidationResult.ToUpper() == "D")))
+                                claimValidated = false;
+                        }
+                    }
+                }
+                else
+                {
+                    claimValidated = false;
+                }
+
+                return claimValidated;
+            }
+            catch (OpusException opusException)
+            {
+                errorResponseCode = getError(ref opusException);
+                base.HandleError(opusException);
+                return false;
+            }
+            finally
+            {
+                // Runs on every exit in New mode, with the error code from the catch if an
+                // OpusException was caught.
+                if (_claimMode == FKClaimMode.New)
+                {
+                    SetClaimResponseIfNull_V4(totSelectedAmount, errorResponseCode);
+                }
+
+                SetButtonsAndText();
+                fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
+            }
+        }
+
+        // from frmTVR2008.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ValidateRequest_V3' and no accessible ext
+        /// <summary>
+        /// Checks the selected treatments against version 3 of the service. Returns true only when
+        /// Check14DayRule passes, the claim has treatments, no OpusException is thrown and no
+        /// treatment came back with result "D".
+        /// </summary>
+        private Boolean ValidateRequest_V3(Boolean showContinueMessage, Boolean showValidatedOkMsg)
+        {
+            claimResponse3Type = null;
+            FKErrorResponseCode errorResponseCode = FKErrorResponseCode.fkUnknown;
+
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+
+            this.ttxtFKHighCostAmount.Text = "";
+
+            decimal opusEstClaimAmount = 0;
+            decimal totSelectedAmount = 0;
+            try
+            {
+                Boolean claimValidated = true;
+                Int32 atbUsageCount = 0;
+                Decimal atbAmount = 0;
+                Decimal stbAmount = 0;
+                Int32 stbCause = 0;
+                Boolean IsEsbFlagUsed = false;
+                int totalTeethCount=0;
+                int untreatedTeethCount=0;
+                Boolean IsHighcostResetflag = false;
+                Boolean IsPlannedTreatmentDate = false;
+                // A real date is only taken in plan and correction modes. In other modes
+                // IsPlannedTreatmentDate is false and the current time is passed with it.
+                DateTime dPlannedTreatmentDate= DateTime.Now;
+
+                // Kontrollerar om samtliga behandlingar passerar FK:s regler för tidigast debitering
+                if (!Check14DayRule())
+                    return false;
+
+                // Correction mode only recomputes ClaimAmount. No estimate is calculated, so
+                // OpusClaimAmountResult is left unchanged.
+                if (_claimMode == FKClaimMode.Correction)
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                if (_claimMode == FKClaimMode.New)
+                {
+                    // Uppdaterar ClaimAmount för egen beräknat belopp
+                    opusEstClaimAmount = this.CalculateEstimatedAmount(ref totSelectedAmount);
+                    _claim.OpusClaimAmountResult = opusEstClaimAmount;
+
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    if (this.txtTeethCount.Enabled || this.txtUntreatedTeethCount.Enabled)
+                    {
+                        IsEsbFlagUsed = true;
+                        // Both fields are parsed if either one is enabled. Empty or non-numeric
+                        // text makes Convert.ToInt32 throw a FormatException, which the catch
+                        // below does not handle.
+                        totalTeethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+
+                // The reset flag is read and sent in every mode, not only New.
+                if (this.chkHighcostResetflag.Checked)
+                {
+                    IsHighcostResetflag = true;
+                }
+
+                if (_claimMode == FKClaimMode.Plan || 
+                    _claimMode == FKClaimMode.PlanSend || 
+                    _claimMode == FKClaimMode.Correction || 
+                    _claimMode == FKClaimMode.CorrectionSend)
+                {
+                    IsPlannedTreatmentDate = true;
+                    dPlannedTreatmentDate = this.dtpPlannedTreatmentDate.Value;
+                }
+                else
+                {
+                    // Reached for New and for any mode other than the four listed, because only
+                    // those four send a planned date.
+                    this.txtOpusHighCostAmount.Text = "används ej";
+                }
+                
+                // Runs after the amounts above are computed and before the request is built from
+                // dsTVR.
+                FilterSelectedRows_V2();
+
+                // Uppdatera kostnden för FK
+                if (!_ph.FkPatientData.LastCheckedDate.HasValue)
+                {
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                }
+                else
+                {
+                    // The timestamp is two-digit year, month and day, then 24-hour time. The "n"
+                    // format uses the current culture's group separator and two decimals, so
+                    // 1234.5 shows as "1,234.50" under en-US.
+                    this.lblFKHighCostAmount.Text = string.Format("FK ({0})", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+                
+                // Hämta uppgifter
+                atbUsageCount = GetATBUsageCount();
+                atbAmount = GetATBAmount();
+                stbAmount = GetSTBAmount();
+                stbCause = GetSTBCause();
+
+                // Validera td-rader
+                if (this._claim.HasTreatments)
+                {
+                    Object dResponse = this._uiTVR2008Dental.ValidateRequest_V3(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // This compares the exact type. A derived type or any other object leaves
+                    // claimResponse3Type null.
+                    if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV3.ValidateClaimResponse3Type))
+                    {
+                        claimResponse3Type = (OPUS.DataAccess.Dental.TandenV3.ValidateClaimResponse3Type)dResponse;
+                    }
+
+                    if (_claimMode == FKClaimMode.New)
+                    {
+                        if (claimResponse3Type != null)
+                        {
+                            decimal fkAmount = decimal.Parse(claimResponse3Type.claimamount.ToString().Replace(".", ","));
+                            decimal opusAmount = decimal.Parse(opusEstClaimAmount.ToString().Replace(".", ","));
+                        }
+                        // On the normal New path SetClaimResponseIfNull_V3 runs here and then
+                        // again in finally with the same arguments. It must give the same result
+                        // when called twice.
+                        SetClaimResponseIfNull_V3(totSelectedAmount, errorResponseCode);
+                    }
+
+                    // If the service returns an amount of zero, the earlier ClaimAmountResult is
+                    // kept rather than cleared.
+                    if (claimResponse3Type.claimamount != 0)
+                    {
+                        _claim.ClaimAmountResult = claimResponse3Type.claimamount;
+                    }
+
+                    // Kolla så status inte är underkänd
+                    if (claimValidated)
+                    {
+                        // The "D" check only applies when HasClaim, HasTreatments and Validated
+                        // are all true. If any of them is false, claimValidated stays true. V5 and
+                        // later use IsClaimFullyApproved, which returns false in that case.
+                        if (_claim.HasClaim && _claim.HasTreatments && _claim.Validated)
+                        {
+                            // ToUpper makes "d" reject as well. A null ValidationResult does not
+                            // count as a rejection.
+                            if (_claim.Treatments.Any(t => (t.ValidationResult != null && t.ValidationResult.ToUpper() == "D")))
+                                claimValidated = false;
+                        }
+                    }
+                }
+                else
+                {
+                    // With no treatments no request is sent and false is returned, but finally
+                    // still updates the form.
+                    claimValidated = false;
+                }
+
+                return claimValidated;
+            }
+            catch (OpusException opusException)
+            {
+                errorResponseCode = getError(ref opusException);
+                base.HandleError(opusException);
+                return false;
+            }
+            finally
+            {
+                // This block runs on every exit: after the early return when Check14DayRule fails,
+                // after the path with no treatments, and after an OpusException. In the last case
+                // errorResponseCode holds what getError set in the catch; otherwise it is still
+                // fkUnknown.
+                if (_claimMode == FKClaimMode.New)
+                {
+                    SetClaimResponseIfNull_V3(totSelectedAmount, errorResponseCode);
+                }
+
+                // These two calls also run after a failure. The form therefore shows the state
+                // left by this attempt, including messages the service returned.
+                SetButtonsAndText();
+                fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
+            }
+        }
+
+        // from frmTVR2008.3.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenSaveClaimRequest_V4' and no accessi
+		/// <summary>
+		/// Version-4 save. Same steps as V3, using claimResponse4Type.
+		/// </summary>
+		private void SaveValidatedClaimRequest_V4(bool createClaimRecord, bool showSaveMsg) 
+		{
+			if (_claim.HasClaim) 
+			{
+				if (_claim.RequestID == System.Guid.Empty)
+					_claim.RequestID = System.Guid.NewGuid();
+				_claim.ATBUsageCount = this.GetATBUsageCount();
+				_claim.ATBUsageCountVersion = this.GetATBUsageCountVersion();
+				_claim.ATBAmount = this.GetATBAmount();
+				_claim.STBAmount = this.GetSTBAmount();
+				_claim.STBCause = this.GetSTBCause();
+
+				if (createClaimRecord) 
+				{
+					int userID = 0;
+					decimal atbAmount = GetATBAmount();
+					decimal stbAmount = GetSTBAmount();
+
+					string treatmentDate = _claim.Treatments.First<SEClaimMessageTreatment>().TreatmentDate.ToShortDateString();
+
+					string description = "Ersättningsbegäran för behandling utförd " + treatmentDate;
+					if (atbAmount != 0) description += ", ATB: " + atbAmount.ToString() + " kr";
+					if (stbAmount != 0) description += ", STB: " + stbAmount.ToString() + " kr";
+					string details = "Ersättningsbegäran från patient " + _opusGlb.ActiveCustomer.DisplayedName + ", pat.nr. " + _opusGlb.ActiveCustomer.CustomerNumber.ToString() + " för behandling utförd " + treatmentDate;
+
+					DataSet dsCustomer = _opusGlb.MainWebService.GetCustomerByCustomerNo(-32000);//Patientens sekretessmarkerade nr.
+
+					if (dsCustomer.Tables["Customer"].Rows.Count != 0) 
+						userID = dsCustomer.FirstRowOrDefault<int>("Customer", "ActorID");
+
+					if (_claim.PreAssessmentClaimStatus != PreAssessmentClaimStatusType.NoValue)
+						_claim.PreAssessmentClaimStatus = PreAssessmentClaimStatusType.Cancelled;
+
+					_claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR, claimResponse4Type, _opusGlb.ActiveEmployee.ELID, _opusGlb.ActiveBusiness.BLID, _opusGlb.ActiveCustomer.ActorID, userID, description, details, _opusGlb.ActiveUser.UserID, claimResponse4Type.claimamount,atbAmount,false,stbAmount);
+					this._dialogResult = DialogResult.OK;
+				} 
+				else 
+				{
+					_claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR, claimResponse4Type);
+					this._dialogResult = DialogResult.OK;
+				}
+				// Notify user
+				if (showSaveMsg) 
+				{
+					if (_claim.SeClaimMessageID > 0)
+						UserMessage.ShowInformation(this, "Ersättningsbegäran är sparad");
+					else
+						UserMessage.ShowWarning("Ersättningsbegäran sparades ej");
+				}
+
+				this.SetButtonsAndText();
+				if (_claim.HasClaim)
+					fillFormData(_claim);
+			}
+		}
+
+        // from frmTVR2008.3.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenSaveClaimRequest_V3' and no accessi
+		/// <summary>
+		/// Version-3 save. Like V2, but it also stores the ATB usage-count version and the STB
+		/// amount and cause. A nonzero STB amount is added to the description.
+		/// </summary>
+		private void SaveValidatedClaimRequest_V3(bool createClaimRecord, bool showSaveMsg) 
+		{
+			if (_claim.HasClaim) 
+			{
+				if (_claim.RequestID == System.Guid.Empty)
+					_claim.RequestID = System.Guid.NewGuid();
+				_claim.ATBUsageCount = this.GetATBUsageCount();
+				_claim.ATBUsageCountVersion = this.GetATBUsageCountVersion();
+				_claim.ATBAmount = this.GetATBAmount();
+				_claim.STBAmount = this.GetSTBAmount();
+				_claim.STBCause = this.GetSTBCause();
+
+				if (createClaimRecord) 
+				{
+					int userID = 0;
+					decimal atbAmount = GetATBAmount();
+					decimal stbAmount = GetSTBAmount();
+
+					string treatmentDate = _claim.Treatments.First<SEClaimMessageTreatment>().TreatmentDate.ToShortDateString();
+
+					string description = "Ersättningsbegäran för behandling utförd " + treatmentDate;
+					if (atbAmount != 0) description += ", ATB: " + atbAmount.ToString() + " kr";
+					if (stbAmount != 0) description += ", STB: " + stbAmount.ToString() + " kr";
+					string details = "Ersättningsbegäran från patient " + _opusGlb.ActiveCustomer.DisplayedName + ", pat.nr. " + _opusGlb.ActiveCustomer.CustomerNumber.ToString() + " för behandling utförd " + treatmentDate;
+
+					DataSet dsCustomer = _opusGlb.MainWebService.GetCustomerByCustomerNo(-32000);//Patientens sekretessmarkerade nr.
+
+					if (dsCustomer.Tables["Customer"].Rows.Count != 0) 
+						userID = dsCustomer.FirstRowOrDefault<int>("Customer", "ActorID");
+
+					if (_claim.PreAssessmentClaimStatus != PreAssessmentClaimStatusType.NoValue)
+						_claim.PreAssessmentClaimStatus = PreAssessmentClaimStatusType.Cancelled;
+
+					_claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR, claimResponse3Type, _opusGlb.ActiveEmployee.ELID, _opusGlb.ActiveBusiness.BLID, _opusGlb.ActiveCustomer.ActorID, userID, description, details, _opusGlb.ActiveUser.UserID, claimResponse3Type.claimamount,atbAmount,false,stbAmount);
+					this._dialogResult = DialogResult.OK;
+				} 
+				else 
+				{
+					_claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR, claimResponse3Type);
+					this._dialogResult = DialogResult.OK;
+				}
+
+				// Notify user
+				if (showSaveMsg) 
+				{
+					if (_claim.SeClaimMessageID > 0)
+						UserMessage.ShowInformation(this, "Ersättningsbegäran är sparad");
+					else
+						UserMessage.ShowWarning("Ersättningsbegäran sparades ej");
+				}
+
+				this.SetButtonsAndText();
+				if (_claim.HasClaim)
+					fillFormData(_claim);
+			}
+		}
+
+        // from frmTVR2008.3.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenSubmitAndSaveClaimRequest_V8' and n
+		/// <summary>
+		/// Same flow as SubmitClaim_V6, using the version-8 count, response, save and submit calls.
+		/// </summary>
+		private void SubmitClaim_V8(ref frmSynchronousStatusInfo frm)
+		{
+			string msg;
+			DialogResult answer = DialogResult.Cancel;
+
+			if (!_claim.HasClaim) return;
+			if (!Check14DayRule()) return;
+
+			string ClaimPersNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveCustomer).DisplayedPersonalNo;
+			int clinicID = int.Parse(((OPUS.Data.Main.BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+            DateTime claimDate = DateTime.Now;
+			if (_claim.CreatedDate > DateTime.MinValue)
+			{
+				claimDate = _claim.CreatedDate;
+				if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+					ClaimPersNo = _claim.FirstClaimRow["PatientID"].ToString();
+				if (_claim.ClinicID > 0) clinicID = _claim.ClinicID;
+			}
+			if (_opusGlb.DentalWebService.CountPreviousClaims_V8(clinicID,ClaimPersNo, claimDate,true) > 0)
+			{// Nu måste man tom skriva ut sin egen tidigare
+				UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan." + "\n" + "Du måste skicka in dessa räkningar innan du kan fortsätta!");
+				return;
+			}
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate(); 
+            // Make sure that we have at least synced the claim before submitting
+			if (_claim.SeClaimMessageID <= 0)
+			{
+				_claim.SetAdded(true,false,true,true);
+				// The version-8 save reads claimResponse6Type_V8, so it must not be null here.
+				if (claimResponse6Type_V8 == null)
+				{
+                    decimal atb;
+                    atb = 0.0M;
+                    claimResponse6Type_V8 = GetEmptyResponseType_V8(CalculateEstimatedAmount(ref atb));
+				}
+				SaveValidatedClaimRequest_V8(true, false);
+			}
+			// Apply Claim if record saved
+			if (_claim.SeClaimMessageID > 0)
+			{
+				frm.Show();
+				string orgNo = ((OPUS.Data.Main.MainActor)_opusGlb.ActiveBusiness).OrgNo;
+				DataSet dsTVR = _claim.dsTVR;
+				answer = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V8(orgNo, ref dsTVR);
+				_claim.dsTVR = dsTVR;
+				frm.Close();
+			}
+
+			// Notify user about results
+			if (answer == DialogResult.Yes) 
+			{
+				msg = "Ersättningsbegäran är skickad till FK";
+				OPUS.UI.General.UserMessage.ShowInformation(this, msg);
+
+				// Register the type of receipt being printed to the Audit Journal
+				OPUS.Global.OpusAuditEventArgs opusAudit = new OPUS.Global.OpusAuditEventArgs(
+					_opusGlb.ActiveEmployee.ActorID, 
+					_opusGlb.ActiveBusiness.ActorID, 
+					_opusGlb.ActiveCustomer.ActorID, 
+					AuditTable.Dental, 
+					0, 
+					0, 
+					AuditType.Print, 
+					AuditEvent.PrintClaim, 
+					AuditSeverity.Notice, 
+					"Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), 
+					false);
+				
+				_opusGlb.AuditAddRecord(null, opusAudit);
+			}
+
+			SetButtonsAndText();
+			_dialogResult = DialogResult.OK;
+		}
+
+        // from frmTVR2008.3.cs: CS0103 The name '_objService' does not exist in the current context
+        /// <summary>
+        /// For each reimbursement row that has a matching journal row, compensation is computed at
+        /// the running high cost, and only then is that row's reference price (FKHon2) added to it.
+        /// Each row therefore sees the cost of the rows before it. Example: start 2000, reference
+        /// prices 1000 and 1500 give calls at 2000 and 3000, ending at 4500.
+        /// </summary>
+        private decimal CalculateTotalHighCostAmount(ref decimal highCostTotal, ref decimal _totalRefPriceInClaim, DataSet dsRecord, List<int> reimbursmentRows, bool resetHighCost, ref decimal atb, ref decimal stb, decimal highCost)
+        {
+            decimal ersattningHCPremains;
+            decimal totalEstimamedExpectedCompensation = 0;
+
+            highCostTotal = highCost;
+
+            foreach (int ersRow in reimbursmentRows)
+            {
+                foreach (DataRow jourRow in dsRecord.Tables["Journal"].Rows)
+                {
+                    if (ersRow == (int)jourRow["ID"])
+                    {
+                        decimal fkRefPrice = (decimal)jourRow.NotDBNull<double>("FKHon2");
+
+                        if (!resetHighCost)
+                        {
+                            // STB
+                            if (GetValidSTBTreatmentCodes().Contains(jourRow["TakstID"].ToString()))
+                            {
+                                decimal price = (decimal)jourRow.NotDBNull<double>("Hon");
+
+                                // While more STB remains than the reference price and the fee
+                                // exceeds it, compensation is based on the full fee (Hon) instead
+                                // of the reference price. The STB is then lowered by the fee and
+                                // may fall below zero, so later rows use the reference price.
+                                if (stb > fkRefPrice && price > fkRefPrice)
+                                {
+                                    ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)price));
+                                }
+                                else
+                                    ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)fkRefPrice));
+
+                                stb = stb - price;
+                            }
+                            else // ATB
+                            {
+                                decimal price = (decimal)jourRow.NotDBNull<double>("Hon");
+
+                                if (atb > fkRefPrice && price > fkRefPrice)
+                                {
+                                    ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)price));
+                                    // goes here if atb-amount had left over to apply, 
+                                    // in this case it is calculated using halfpay and freepay (see GetDentalCompensationSumTVR2008)
+                                }
+                                else
+                                    ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)fkRefPrice));
+
+                                // The ATB is reduced the same way as the STB: by the whole fee,
+                                // even below zero.
+                                atb = atb - price;
+                            }
+
+                            // The reference price in the claim is totalled only when the high cost
+                            // is not reset, so it shows 0 after a reset.
+                            _totalRefPriceInClaim += fkRefPrice;
+
+                        }
+                        else
+                        {
+                            ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)fkRefPrice));
+                        }
+
+                        highCostTotal += fkRefPrice;
+                        totalEstimamedExpectedCompensation += ersattningHCPremains;
+                    }
+                }
+            }
+            return totalEstimamedExpectedCompensation;
+        }
+
+        // from frmTVR2008.3.cs: CS0103 The name '_objService' does not exist in the current context
+        /// <summary>
+        /// Besides the returned total, this refreshes the high-cost and reference-price boxes on
+        /// the form.
+        /// </summary>
+        private decimal CalculateEstimatedAmount(ref decimal estimatedWithOutATBAmount)
+        {
+            decimal highCost = 0; // will be set in UpdateGuiWithHighCostAndRefPrice
+
+            // Fetch the high cost from FK and LOCAL calculation
+            // Fix GUI with TOJ, RP and AP.
+            UpdateGuiWithHighCostAndRefPrice(out highCost);
+
+            List<TreatmentRow> treatmentRows = GetTreatmentRows();
+
+            // STB
+            decimal stbAmount = GetSTBAmount();
+            if (stbAmount > 0)
+                AddSTB(ref treatmentRows, stbAmount);
+
+            // ATB
+            // Vi lägger ATB med i tabellen då det blir enklare så ser att man inte överskrider HCP, som är Patientkostnad - RP - STE. 
+            // Om man sätter den per rad kan ATB hamna på fel ställe i tabellen. T.ex. den delen av ATB som inte används ska inte läggas på den första raden
+            decimal atbAmount = GetATBAmount();
+            if (atbAmount > 0)
+                AddATB(ref treatmentRows, atbAmount);
+
+            CalculatePatientPrice(ref treatmentRows);
+
+            decimal ste = treatmentRows.Where(s => s.SubsidyType == 1).Sum(p => p.STE);
+            decimal hcp = treatmentRows.Sum(a => a.HCP);
+
+            decimal estimatedExpectedAmount = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCost, (double)hcp));
+
+            // stbAmount and atbAmount were passed by value, so the full requested allowances are
+            // added here, not only the parts AddSTB and AddATB could place on rows.
+            decimal total = (stbAmount + atbAmount + ste + estimatedExpectedAmount); // total = Stödklass2 + ATB +  SBE Klass1 + Ertatning Patient(Reflektera High Cost & RP)
+            return total;
+        }
+
+        // from frmTVR2008.3.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ValidateRequest_V2' and no accessible ext
+        private Boolean ValidateRequest_V2(bool showContinueMessage, bool showValidatedOkMsg)
+        {
+
+            FKErrorResponseCode errorCode = FKErrorResponseCode.Undefined;
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+            this.ttxtFKHighCostAmount.Text = "";
+
+            decimal estimatedClaimAmount = 0;
+            decimal estimatedAmountWithoutATB = 0;
+
+            try
+            {
+                Boolean contin = true;
+                int _ATBUsesCount = 0;
+                decimal SelfDeductableAmount = 0;
+
+                bool withGiventTeethCount = false;
+                int teethCount = 0;
+                int untreatedTeethCount = 0;
+
+                bool resetAccHighCost = false;
+                bool usePlannedTreatmentdate = false;
+                DateTime resetAccHighCostDate = DateTime.Now;
+
+                // Returning here still runs the finally block. In PA mode that means the
+                // missing-response handling and the form refresh still happen.
+                if (!Check14DayRule())
+                    return false;
+
+                if (_claimMode == FKClaimMode.AP)
+                {
+                    _claim.ClaimAmount = _claim.CalculateTotAmount();
+                }
+
+                if (_claimMode == FKClaimMode.PA) // Estimation
+                {
+                    estimatedClaimAmount = CalculateEstimatedAmount(ref estimatedAmountWithoutATB);
+                    _claim.OpusClaimAmountResult = estimatedClaimAmount;
+                    _claim.ClaimAmount = _claim.CalculateTotAmount();
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    // Teeth counts are sent only when one of the boxes is enabled. Both boxes are
+                    // then read, and each must hold an integer.
+                    if (txtTeethCount.Enabled || txtUntreatedTeethCount.Enabled)
+                    {
+                        withGiventTeethCount = true;
+                        teethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+                else
+                    this.txtOpusHighCostAmount.Text = "används ej";
+
+                if (this.chkHighcostResetflag.Checked)
+                    resetAccHighCost = true;
+
+                // For these modes the planned treatment date is sent as the reset date. Otherwise
+                // the DateTime.Now default is sent with usePlannedTreatmentdate false.
+                if (_claimMode == FKClaimMode.DA || _claimMode == FKClaimMode.AP || _claimMode == FKClaimMode.EU || _claimMode == FKClaimMode.TP)      // DA=Resetrapport, AP=Återbetalningsbegäran, EU=Slututredningsrapport, TP=Tilläggsrapport
+                {
+                    usePlannedTreatmentdate = true;
+                    resetAccHighCostDate = this.dtpPlannedTreatmentDate.Value;
+                }
+
+                if (_claimMode == FKClaimMode.PA)      // First sent preassessment only
+                {
+                    // Starts from the active customer and clinic. A claim that was already created
+                    // (CreatedDate set) uses its own stored patient and clinic when present.
+                    // int.Parse throws if ClinicNo is not numeric.
+                    string clipersno = _opusGlb.ActiveCustomer.DisplayedPersonalNo.Replace("-", "");
+                    int cliorgno = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+                    if (_claim.CreatedDate > DateTime.MinValue)
+                    {
+                        if (_claim.PatientID != "")
+                            clipersno = _claim.PatientID;
+
+                        if (_claim.ClinicID != 0)
+                            cliorgno = _claim.ClinicID;
+                    }
+                    _opusGlb.DentalWebService.CountPreviousClaims_V2(cliorgno, clipersno, _claim.CreatedDate, true);
+                }
+
+                // Must run before validation: it replaces _claim.dsTVR, the dataset sent at the
+                // next call.
+                FilterSelectedRows_V2();
+
+                // "Okänt" is shown when the agency has never been checked. Otherwise the label
+                // carries the time of the last check.
+                if (_ph.FkPatientData.LastCheckedDate == null)
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                else
+                {
+                    lblFKHighCostAmount.Text = string.Format("{0} ({1})", "FK", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+
+                _ATBUsesCount = GetATBUsageCount();
+                SelfDeductableAmount = GetATBAmount();
+
+                if (_claim.HasTreatments)
+                {
+                    object obj = _uiTVR2008Dental.ValidateRequest_V2(_claim.dsTVR, _ATBUsesCount, SelfDeductableAmount, withGiventTeethCount,
+                        teethCount, untreatedTeethCount, resetAccHighCost, usePlannedTreatmentdate, resetAccHighCostDate, _claimMode, this, showValidatedOkMsg);
+
+                    // The exact-type check means any other result leaves claimResponse2Type at its
+                    // previous value.
+                    if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.ValidateClaimResponse2Type))
+                        claimResponse2Type = (OPUS.DataAccess.Dental.TandenV2.ValidateClaimResponse2Type)obj;
+
+                    if (_claimMode == FKClaimMode.PA)     // First sent preassessment only
+                    {
+
+                        if (claimResponse2Type != null)
+                        {
+                            decimal test1 = decimal.Parse(claimResponse2Type.claimamount.ToString().Replace(".", ","));
+                            decimal test2 = decimal.Parse(estimatedClaimAmount.ToString().Replace(".", ","));
+                        }
+
+                        SetClaimResponseIfNull_V2(estimatedAmountWithoutATB, errorCode);
+                    }
+
+                    // Only a nonzero agency amount replaces ClaimAmountResult. A zero keeps the
+                    // earlier result.
+                    if (claimResponse2Type.claimamount != 0)
+                    {
+                        _claim.ClaimAmountResult = claimResponse2Type.claimamount;
+                    }
+
+                    if (contin)
+                    {
+                        if (_claim.HasClaim && _claim.HasTreatments)
+                        {
+                            // A validated claim with any treatment whose result is "D" (any case)
+                            // makes the method return false.
+                            if (_claim.Validated)
+                                if (_claim.Treatments.Any(t => t.ValidationResult != null && t.ValidationResult.ToUpper() == "D"))
+                                    contin = false;
+                        }
+                    }
+                }
+                else
+                    contin = false;
+
+                return contin;
+            }
+            catch (OpusException oe)
+            {
+                // errorCode is set before finally runs, so SetClaimResponseIfNull_V2 there can
+                // react to the agency error.
+                errorCode = getError(ref oe);
+                HandleError(oe);
+                return false;
+            }
+            finally
+            {
+                // In PA mode this repeats the call made in the try block, so it also covers the
+                // paths that leave early or throw.
+                if (_claimMode == FKClaimMode.PA)     // First sent preassessment only
+                    SetClaimResponseIfNull_V2(estimatedAmountWithoutATB, errorCode);
+
+                SetButtonsAndText();
+                fillFormData(_claim);
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenSaveClaimRequest_V4' and no accessi
+        private void SaveValidatedPreassessmentRequest_V4()
+        {
+            if (_claim.HasClaim)
+            {
+                _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Sent;
+                _claim.PreAssessmentReason = txtPreAssessmentReason.Text;
+
+                if (claimResponse4Type == null)
+                {
+                    FilterSelectedRows_V2();
+                    claimResponse4Type = GetEmptyResponseType_V4(0);
+
+                    _claim.SaveDataAsUnvalidated(
+                        int.Parse(_opusGlb.ActiveBusiness.ClinicNo),
+                        _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", ""),
+                        GetPatientPersonalNo(_claim.PatientActor_ID).Replace("-", ""));
+                }
+
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR,
+                        claimResponse4Type,
+                        _opusGlb.ActiveEmployee.ELID,
+                        _opusGlb.ActiveBusiness.BLID,
+                        _opusGlb.ActiveCustomer.ActorID,
+                        0,
+                        "Förhandsprövning",
+                        "",
+                        _opusGlb.ActiveUser.UserID,
+                        claimResponse4Type.claimamount,
+                        GetATBAmount(),
+                        true,
+                        GetSTBAmount());
+                }
+                else
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR, claimResponse4Type);
+                }
+
+                _dialogResult = DialogResult.OK;
+                UI.General.UserMessage.ShowInformation(this, "Förhandsprövningen är sparad");
+                SetButtonsAndText();
+
+                fillFormData(_claim);
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenSaveClaimRequest_V3' and no accessi
+        private void SaveValidatedPreassessmentRequest_V3()
+        {
+            if (_claim.HasClaim)
+            {
+                _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Sent;
+                // From V3 onward the reason typed into the form is stored with the pre-assessment.
+                _claim.PreAssessmentReason = txtPreAssessmentReason.Text;
+
+                if (claimResponse3Type == null)
+                {
+                    FilterSelectedRows_V2();
+                    claimResponse3Type = GetEmptyResponseType_V3(0);
+
+                    _claim.SaveDataAsUnvalidated(
+                        int.Parse(_opusGlb.ActiveBusiness.ClinicNo),
+                        _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", ""),
+                        GetPatientPersonalNo(_claim.PatientActor_ID).Replace("-", ""));
+                }
+
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR,
+                        claimResponse3Type,
+                        _opusGlb.ActiveEmployee.ELID,
+                        _opusGlb.ActiveBusiness.BLID,
+                        _opusGlb.ActiveCustomer.ActorID,
+                        0,
+                        "Förhandsprövning",
+                        "",
+                        _opusGlb.ActiveUser.UserID,
+                        claimResponse3Type.claimamount,
+                        GetATBAmount(),
+                        true,
+                        GetSTBAmount());
+                }
+                else
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR, claimResponse3Type);
+                }
+
+                _dialogResult = DialogResult.OK;
+                UI.General.UserMessage.ShowInformation(this, "Förhandsprövningen är sparad");
+                SetButtonsAndText();
+
+                fillFormData(_claim);
+            }
+        }
+
+        // from frmTVR2008.5.2.cs: CS0103 The name '_sioValdationResponse' does not exist in the current context
+        private void ApplySio10T()
+        {
+            foreach (var treatment in _claim.Treatments)
+            {
+                var stbValue = 0;
+                // Without a response, every treatment is set to subsidy type 0 (ATE). With one, a
+                // treatment missing from the results throws on FirstOrDefault.
+                if (_sioValdationResponse != null)
+                {
+                    stbValue = Convert.ToInt16(_sioValdationResponse.ValidationResults.FirstOrDefault(row => row.Treatment.Id == treatment.Record_ID).EligibleForSpecialSubsidy);
+                }
+
+                treatment.Row["SubsidyType"] = stbValue;
+                treatment.Row["SubsidyTypeText"] = GetSubsityTypeText(stbValue);
+            }
+        }
+
+        // from frmTVR2008.5.2.cs: CS0103 The name '_sioValdationResponse' does not exist in the current context
+        private bool UpdateSio10T()
+        {
+            var currentCustomer = _opusGlb.ActiveCustomerHandler;
+            // Customers outside the IsCompentation67 range skip external validation and count as
+            // success.
+            if (!SioValidatorHelper.IsCompentation67(((MainActor)currentCustomer.Data).BirthDate))
+            {
+                return true;
+            }
+
+            var treatments = new List<SioValidationHttpClient.TreatmentDto>();
+
+            foreach (var a in _claim.Treatments)
+            {
+                int tooth = 0;
+                // A position that is not a number is sent as tooth 0.
+                int.TryParse(a.Position, out tooth);
+
+                object evaluation = a.Row["Referral"];
+
+                treatments.Add(new SioValidationHttpClient.TreatmentDto
+                {
+                    Id = a.Record_ID,
+                    ProcedureCode = a.TreatmentCode,
+                    ConditionCode = Convert.ToString(a.Row["DiagnosisCode"]),
+                    PriceType = !Convert.IsDBNull(evaluation) ? Convert.ToInt16(evaluation) : 0,
+                    Fee = Convert.ToDouble(a.Price),
+                    ToothPosition = tooth,
+                    TreatmentDate = a.TreatmentDate.ToString("yyyy-MM-dd")
+                });
+            }
+
+            // Age is the difference in calendar years only, so it can be one higher than the real
+            // age before the birthday.
+            var age = DateTime.Now.Year - ((MainActor)currentCustomer.Data).BirthDate.Year;
+            var succeed = false;
+            Cursor = Cursors.WaitCursor;
+            try
+            {
+                var sioClient = new SioValidationHttpClient();
+                _sioValdationResponse = sioClient.ValidateTreatmentsForSte(age, ((MainActor)currentCustomer.Data).BirthDate, treatments);
+                succeed = true;
+            }
+            catch
+            {
+            }
+            Cursor = Cursors.Default;
+
+            return succeed;
+        }
+
+        // from frmTVR2008.5.2.cs: CS0103 The name 'RefreshFKFileStatusInfo' does not exist in the current context
+        private void OpenFKFileManagement(bool readOnly, Permission permission)
+        {
+            if (_claimMode == FKClaimMode.CentralAssessment)
+            {
+                // Central assessment prefers rows with treatment code 22260. When there are none,
+                // it falls back to every row. Either way the first row supplies the record ID, so
+                // an empty treatment table throws here.
+                var treatments = _claim.ClaimMessageTreatmentsTable.Select("Kode = 22260");
+                if(treatments.Length == 0)
+                {
+                    treatments = _claim.ClaimMessageTreatmentsTable.Select();
+                }
+                var arguments = new OpenFileManagementFKEventArgs()
+                {
+                    ClaimId = _claim.ClaimID,
+                    ClaimMessageID = _claim.SeClaimMessageID.ToString(),
+                    DentalRecordId = treatments[0]["Record_ID"].ToString(),
+                    ReadOnly = readOnly,
+                    Permission = permission
+                };
+                // The central-assessment path posts to the main queue and does not refresh file
+                // status, unlike the grid path below.
+                MessageBroker.Instance().PostMessage(this, arguments, MessageQueues.Main);
+                return;
+            }
+
+            var r = gridTVRRows.SelectedRows;
+            // Attachments are opened only for exactly one selected row. No selection or a
+            // multi-row selection does nothing.
+            if (r.Count == 1)
+            {
+                int treatmentID = int.Parse(r[0].Cells["SeClaimMessageTreatmentsID"].Value.ToString());
+
+                var dr = _claim.ClaimMessageTreatmentsTable.Select("SeClaimMessageTreatmentsID = " + treatmentID.ToString());
+
+                OpenFileManagementFKEventArgs openFileManagementArguments = new OpenFileManagementFKEventArgs();
+                openFileManagementArguments.ClaimId = _claim.ClaimID.ToString();
+                openFileManagementArguments.ClaimMessageID = _claim.SeClaimMessageID.ToString();
+                openFileManagementArguments.DentalRecordId = dr[0]["Record_ID"].ToString();
+                openFileManagementArguments.ReadOnly = readOnly;
+                openFileManagementArguments.Permission = permission;
+
+
+                MessageBroker.Instance().PostMessage(this, openFileManagementArguments);
+
+                RefreshFKFileStatusInfo(_claim.SeClaimMessageID);
+            }
+        }
+
+        // from frmTVR2008.5.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenGetMessage_V5' and no accessible ex
+        /// <summary>
+        /// Returns Undefined for any service version not listed, which differs from any stored
+        /// result and triggers the processing branch in GetMessage.
+        /// </summary>
+        private FKResponseResultType TandenGetMessage(Guid requestID, string orgNo, string clinicID)
+        {
+            FKResponseResultType result = FKResponseResultType.Undefined;
+
+            if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi52)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi521SP1)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi524SP1)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi4250)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi610)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi74)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi80)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+
+            return result;
+        }
+
+        // from frmTVR2008.5.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ProcessClaimResponses_V2' and no accessib
+        private void TandenGetMessageAndProcessClaimResponses(Guid requestID, int businessID, string orgNo, string clinicID, ref FKResponseResultType result)
+        {
+            // An FKServiceVersion not listed here leaves result unchanged and processes nothing.
+            switch (_opusGlb.App.FKServiceVersion)
+            {
+                case FKServiceVersion.FKServiceVersionFi52:
+                    result = _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V2(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi521SP1:
+                    result = _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi524SP1:
+                    result = _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V4(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi4250:
+                    result = _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V5(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi610:
+                    result = _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V6(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi74:
+                    result = _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V7(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi80:
+                    result = _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V8(businessID, clinicID, requestID);
+                    break;
+            }
+        }
+
+        // from frmTVR2008.cs: CS0246 The type or namespace name 'frmEditTVRNotes' could not be found (are you missing a using d
+        private void btnEditNotes_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                string notes = null;
+                string teethNotes = null;
+                var frmNotes = new frmEditTVRNotes(_claim.dsTVR, false);
+                if (frmNotes.ShowDialog(ref notes, ref teethNotes) == DialogResult.OK)
+                {
+                    // Setting the text raises txtNotes_TextChanged, which copies the notes into
+                    // the claim.
+                    if (notes != null)
+                    {
+                        txtNotes.Text = notes;
+                    }
+                }
+
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
+
+        // from frmTVR2008.2.2.cs: CS0103 The name 'SaveValidatedPreassessmentRequest_V3' does not exist in the current context
+        /// <summary>
+        /// Saves and sends a pre-assessment as message version 3: stores the request if it has no
+        /// message ID yet, then sends it if it now has one.
+        /// </summary>
+        private void SendPreAssessmentClaimRequest_V3(ref frmSynchronousStatusInfo infoFrm)
+        {
+            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
+            // Dashes are removed from the employee's personal number before it is passed on.
+            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+            if (_claim.HasClaim)
+            {
+                int? teethCount = null;
+                if (txtTeethCount.Enabled)
+                    teethCount = int.Parse(txtTeethCount.Text);
+                int? untreatedTeethCount = null;
+                if (txtUntreatedTeethCount.Enabled)
+                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
+
+                // ClinicNo must parse as an int or this throws before saving.
+                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    SaveValidatedPreassessmentRequest_V3();
+                }
+                if (_claim.SeClaimMessageID > 0)
+                {
+                    infoFrm.Show();
+                    Application.DoEvents();
+                    DataSet resultSet = _claim.dsTVR;
+                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V3(orgNo, ref resultSet);
+                    _claim.dsTVR = resultSet;
+                    infoFrm.Close();
+                    if (tcOutId != Guid.Empty)
+                    {
+                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
+                    }
+                }
+                SetButtonsAndText();
+                _dialogResult = DialogResult.OK;
+            }
+
+        }
+
+        // from frmTVR2008.2.2.cs: CS0103 The name 'CalculateEstimatedAmount' does not exist in the current context
+        /// <summary>
+        /// Version 5 of the claim submission; the steps and stop conditions are the same as version
+        /// 2, with V5 calls and its own claimResponse4Type_V5 field.
+        /// </summary>
+        private void SubmitClaim_V5(ref frmSynchronousStatusInfo frm)
+        {
+            DialogResult dlgReturn = DialogResult.Cancel;
+            if (!_claim.HasClaim)
+                return;
+
+            if (!Check14DayRule()) return;
+
+            string personalNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+            int clinicId = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+            DateTime fromDate = DateTime.Now;
+
+            if (_claim.CreatedDate > DateTime.MinValue)
+            {
+                fromDate = _claim.CreatedDate;
+                if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+                    personalNo = _claim.FirstClaimRow["PatientID"].ToString();
+                if (_claim.ClinicID > 0)
+                    clinicId = _claim.ClinicID;
+            }
+
+            if (_opusGlb.DentalWebService.CountPreviousClaims_V5(clinicId, personalNo, fromDate, true) > 0)
+            {
+                UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan du kan fortsätta!");
+                return;
+            }
+
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+            if ((_claim.SeClaimMessageID <= 0))
+            {
+                _claim.SetAdded(true, false, true, true);
+                if (claimResponse4Type_V5 == null)
+                {
+                    decimal tmp = default(decimal);
+                    claimResponse4Type_V5 = GetEmptyResponseType_V5(CalculateEstimatedAmount(ref tmp));
+                }
+                SaveValidatedClaimRequest_V5(true, false);
+            }
+            if (_claim.SeClaimMessageID > 0)
+            {
+                frm.Show();
+                string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+                DataSet resultSet = _claim.dsTVR;
+                dlgReturn = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V5(orgNo, ref resultSet);
+                _claim.dsTVR = resultSet;
+                frm.Close();
+            }
+            if (dlgReturn == DialogResult.Yes)
+            {
+                UserMessage.ShowInformation(this, "Ersättningsbegäran är skickad till FK");
+                _opusGlb.AuditAddRecord(null, new OpusAuditEventArgs(_opusGlb.ActiveEmployee.ActorID, _opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveCustomer.ActorID, AuditTable.FunctionCall, 0, 0, AuditType.Unspecified, AuditEvent.OpusPrint_TVR_PatienID, AuditSeverity.Normal, "Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), false));
+            }
+            SetButtonsAndText();
+            _dialogResult = DialogResult.OK;
+
+        }
+
+        // from frmTVR2008.2.2.cs: CS0103 The name 'CalculateEstimatedAmount' does not exist in the current context
+        /// <summary>
+        /// Version 3 of the claim submission; the steps and stop conditions are the same as version
+        /// 2, with V3 service calls and claimResponse3Type.
+        /// </summary>
+        private void SubmitClaim_V3(ref frmSynchronousStatusInfo frm)
+        {
+            DialogResult dlgReturn = DialogResult.Cancel;
+            if (!_claim.HasClaim)
+                return;
+
+            if (!Check14DayRule()) return;
+
+            string personalNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+            int clinicId = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+            DateTime fromDate = DateTime.Now;
+
+            if (_claim.CreatedDate > DateTime.MinValue)
+            {
+                fromDate = _claim.CreatedDate;
+                if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+                    personalNo = _claim.FirstClaimRow["PatientID"].ToString();
+                if (_claim.ClinicID > 0)
+                    clinicId = _claim.ClinicID;
+            }
+
+            if (_opusGlb.DentalWebService.CountPreviousClaims_V3(clinicId, personalNo, fromDate, true) > 0)
+            {
+                UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan du kan fortsätta!");
+                return;
+            }
+
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+            if ((_claim.SeClaimMessageID <= 0))
+            {
+                _claim.SetAdded(true, false, true, true);
+                if (claimResponse3Type == null)
+                {
+                    decimal tmp = default(decimal);
+                    claimResponse3Type = GetEmptyResponseType_V3(CalculateEstimatedAmount(ref tmp));
+                }
+                SaveValidatedClaimRequest_V3(true, false);
+            }
+            if (_claim.SeClaimMessageID > 0)
+            {
+                frm.Show();
+                string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+                DataSet resultSet = _claim.dsTVR;
+                dlgReturn = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V3(orgNo, ref resultSet);
+                _claim.dsTVR = resultSet;
+                frm.Close();
+            }
+            if (dlgReturn == DialogResult.Yes)
+            {
+                UserMessage.ShowInformation(this, "Ersättningsbegäran är skickad till FK");
+                _opusGlb.AuditAddRecord(null, new OpusAuditEventArgs(_opusGlb.ActiveEmployee.ActorID, _opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveCustomer.ActorID, AuditTable.FunctionCall, 0, 0, AuditType.Unspecified, AuditEvent.OpusPrint_TVR_PatienID, AuditSeverity.Normal, "Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), false));
+            }
+            SetButtonsAndText();
+            _dialogResult = DialogResult.OK;
+
+        }
+
+        // from frmTVR2008.2.2.cs: CS0103 The name 'CalculateEstimatedAmount' does not exist in the current context
+        /// <summary>
+        /// Submits a reimbursement claim as message version 2. It stops without changing the result
+        /// if there is no claim, the 14-day check fails, or older unsent bills exist.
+        /// </summary>
+        private void SubmitClaim_V2(ref frmSynchronousStatusInfo frm)
+        {
+            DialogResult dlgReturn = DialogResult.Cancel;
+            if (!_claim.HasClaim)
+                return;
+
+            if (!Check14DayRule()) return;
+
+            string personalNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+            // ClinicNo must parse as an int or this throws; the stored claim's clinic may replace
+            // it below.
+            int clinicId = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+            // A new claim is checked for older unsent bills from now; a saved claim is checked
+            // from its own creation date, patient and clinic instead.
+            DateTime fromDate = DateTime.Now;
+
+            // CreatedDate above MinValue marks a claim that was loaded or saved before; a fresh
+            // claim keeps the active customer and clinic.
+            if (_claim.CreatedDate > DateTime.MinValue)
+            {
+                fromDate = _claim.CreatedDate;
+                // The stored patient is used only when the first claim row holds a non-empty
+                // value, so a blank value keeps the active customer's number.
+                if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+                    personalNo = _claim.FirstClaimRow["PatientID"].ToString();
+                if (_claim.ClinicID > 0)
+                    clinicId = _claim.ClinicID;
+            }
+
+            // Any unsent earlier bill for this patient and clinic blocks submission until those
+            // bills are sent first.
+            if (_opusGlb.DentalWebService.CountPreviousClaims_V2(clinicId, personalNo, fromDate, true) > 0)
+            {
+                UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan du kan fortsätta!");
+                return;
+            }
+
+            // Set before saving so the stored request carries the current last treatment date.
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+            if ((_claim.SeClaimMessageID <= 0))
+            {
+                // Only an unsaved claim (message ID zero or below) is marked as added and
+                // validated-saved before sending.
+                _claim.SetAdded(true, false, true, true);
+                // A missing response object is filled with an empty one built from the estimated
+                // amount, so the save has a response to store. One already present is kept.
+                if (claimResponse2Type == null)
+                {
+                    decimal tmp = default(decimal);
+                    claimResponse2Type = GetEmptyResponseType_V2(CalculateEstimatedAmount(ref tmp));
+                }
+                SaveValidatedClaimRequest_V2(true, false);
+            }
+            // Sent only when the save produced an ID; otherwise dlgReturn stays Cancel and neither
+            // the confirmation nor the audit entry follows.
+            if (_claim.SeClaimMessageID > 0)
+            {
+                frm.Show();
+                string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+                DataSet resultSet = _claim.dsTVR;
+                dlgReturn = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V2(orgNo, ref resultSet);
+                _claim.dsTVR = resultSet;
+                frm.Close();
+            }
+            // Only Yes from the send counts as success; that is the only path that writes the
+            // audit record for the active customer.
+            if (dlgReturn == DialogResult.Yes)
+            {
+                UserMessage.ShowInformation(this, "Ersättningsbegäran är skickad till FK");
+                _opusGlb.AuditAddRecord(null, new OpusAuditEventArgs(_opusGlb.ActiveEmployee.ActorID, _opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveCustomer.ActorID, AuditTable.FunctionCall, 0, 0, AuditType.Unspecified, AuditEvent.OpusPrint_TVR_PatienID, AuditSeverity.Normal, "Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), false));
+            }
+            // Buttons are refreshed and the result set to OK even when the send did not return
+            // Yes.
+            SetButtonsAndText();
+            _dialogResult = DialogResult.OK;
+        }
+
+        // from frmTVR2008.3.2.cs: CS0103 The name 'CalculateEstimatedAmount' does not exist in the current context
+		/// <summary>
+		/// Checks, saves if needed, then submits a version-6 claim. It returns early with no change
+		/// when there is no claim, when Check14DayRule fails, or when older unsent claims exist for
+		/// the patient.
+		/// </summary>
+		private void SubmitClaim_V6(ref frmSynchronousStatusInfo frm)
+		{
+			string msg;
+			DialogResult answer = DialogResult.Cancel;
+
+			if (!_claim.HasClaim) return;
+			if (!Check14DayRule()) return;
+
+			string ClaimPersNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveCustomer).DisplayedPersonalNo;
+			// ClinicNo must hold an integer string; int.Parse throws on an empty or non-numeric
+			// value before any check runs.
+			int clinicID = int.Parse(((OPUS.Data.Main.BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+            DateTime claimDate = DateTime.Now;
+			// A claim that already has a creation date keeps its stored date, patient number and
+			// clinic. An empty PatientID or a ClinicID of zero or less falls back to the active
+			// customer or business.
+			if (_claim.CreatedDate > DateTime.MinValue)
+			{
+				claimDate = _claim.CreatedDate;
+				if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+					ClaimPersNo = _claim.FirstClaimRow["PatientID"].ToString();
+				if (_claim.ClinicID > 0) clinicID = _claim.ClinicID;
+			}
+			// The count is asked for the clinic, patient and date of this claim, so a reopened
+			// claim is checked against its own creation date and stored patient, not today's date
+			// and the active customer. Any nonzero count stops the submit before anything is saved
+			// or sent.
+			if (_opusGlb.DentalWebService.CountPreviousClaims_V6(clinicID, ClaimPersNo, claimDate,true) > 0)
+			{// Nu måste man tom skriva ut sin egen tidigare
+				UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan." + "\n" + "Du måste skicka in dessa räkningar innan du kan fortsätta!");
+				return;
+			}
+            // Set before the save so the stored record carries the last treatment date.
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate(); 
+            // Make sure that we have at least synced the claim before submitting
+			if (_claim.SeClaimMessageID <= 0)
+			{
+				_claim.SetAdded(true,false,true,true);
+				// The save reads claimResponse4Type_V6, so an empty response is built from the
+				// estimated amount when none exists yet. The ATB value passed in starts at zero.
+				if (claimResponse4Type_V6 == null)
+				{
+                    decimal atb;
+                    atb = 0.0M;
+                    claimResponse4Type_V6 = GetEmptyResponseType_V6(CalculateEstimatedAmount(ref atb));
+				}
+				SaveValidatedClaimRequest_V6(true, false);
+			}
+			// Apply Claim if record saved
+			if (_claim.SeClaimMessageID > 0)
+			{
+				// The status window is shown only around the blocking call and closed right after
+				// it. An exception from the call leaves it open.
+				frm.Show();
+				string orgNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveBusiness).OrgNo;
+				DataSet dsTVR = _claim.dsTVR;
+				answer = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V6(orgNo, ref dsTVR);
+				_claim.dsTVR = dsTVR;
+				frm.Close();
+			}
+
+			// Notify user about results
+			if (answer == DialogResult.Yes) 
+			{
+				msg = "Ersättningsbegäran är skickad till FK";
+				OPUS.UI.General.UserMessage.ShowInformation(this, msg);
+
+				// Register the type of receipt being printed to the Audit Journal
+				OPUS.Global.OpusAuditEventArgs opusAudit = new OPUS.Global.OpusAuditEventArgs(
+					_opusGlb.ActiveEmployee.ActorID, 
+					_opusGlb.ActiveBusiness.ActorID, 
+					_opusGlb.ActiveCustomer.ActorID, 
+					AuditTable.Dental, 
+					0, 
+					0, 
+					AuditType.Print, 
+					AuditEvent.PrintClaim, 
+					AuditSeverity.Notice, 
+					"Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), 
+					false);
+				
+				_opusGlb.AuditAddRecord(null, opusAudit);
+			}
+
+			// These run on every path past the save, including a failed or cancelled send, so the
+			// buttons follow the claim's current state.
+			SetButtonsAndText();
+			_dialogResult = DialogResult.OK;
+		}
+
+        // from frmTVR2008.3.2.cs: CS0103 The name 'CalculateEstimatedAmount' does not exist in the current context
+		/// <summary>
+		/// Same flow as SubmitClaim_V6, using the version-7 count, response, save and submit calls.
+		/// </summary>
+		private void SubmitClaim_V7(ref frmSynchronousStatusInfo frm)
+		{
+			string msg;
+			DialogResult answer = DialogResult.Cancel;
+
+			if (!_claim.HasClaim) return;
+			if (!Check14DayRule()) return;
+
+			string ClaimPersNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveCustomer).DisplayedPersonalNo;
+			int clinicID = int.Parse(((OPUS.Data.Main.BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+            DateTime claimDate = DateTime.Now;
+			if (_claim.CreatedDate > DateTime.MinValue)
+			{
+				claimDate = _claim.CreatedDate;
+				if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+					ClaimPersNo = _claim.FirstClaimRow["PatientID"].ToString();
+				if (_claim.ClinicID > 0) clinicID = _claim.ClinicID;
+			}
+			// Any earlier unsent version-7 claim for this clinic and patient blocks the submit.
+			if (_opusGlb.DentalWebService.CountPreviousClaims_V7(clinicID,ClaimPersNo, claimDate,true) > 0)
+			{
+				// Nu måste man tom skriva ut sin egen tidigare
+				UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan." + "\n" + "Du måste skicka in dessa räkningar innan du kan fortsätta!");
+				return;
+			}
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate(); 
+            // Make sure that we have at least synced the claim before submitting
+			if (_claim.SeClaimMessageID <= 0)
+			{
+				_claim.SetAdded(true,false,true,true);
+				// The version-7 save reads claimResponse5Type_V7, so it must not be null here.
+				if (claimResponse5Type_V7 == null)
+				{
+                    decimal atb;
+                    atb = 0.0M;
+                    claimResponse5Type_V7 = GetEmptyResponseType_V7(CalculateEstimatedAmount(ref atb));
+				}
+				SaveValidatedClaimRequest_V7(true, false);
+			}
+			// Apply Claim if record saved
+			if (_claim.SeClaimMessageID > 0)
+			{
+				frm.Show();
+				string orgNo = ((OPUS.Data.Main.MainActor)_opusGlb.ActiveBusiness).OrgNo;
+				DataSet dsTVR = _claim.dsTVR;
+				answer = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V7(orgNo, ref dsTVR);
+				_claim.dsTVR = dsTVR;
+				frm.Close();
+			}
+
+			// Notify user about results
+			if (answer == DialogResult.Yes) 
+			{
+				msg = "Ersättningsbegäran är skickad till FK";
+				OPUS.UI.General.UserMessage.ShowInformation(this ,msg);
+
+				// Register the type of receipt being printed to the Audit Journal
+				OPUS.Global.OpusAuditEventArgs opusAudit = new OPUS.Global.OpusAuditEventArgs(
+					_opusGlb.ActiveEmployee.ActorID, 
+					_opusGlb.ActiveBusiness.ActorID, 
+					_opusGlb.ActiveCustomer.ActorID, 
+					AuditTable.Dental, 
+					0, 
+					0, 
+					AuditType.Print, 
+					AuditEvent.PrintClaim, 
+					AuditSeverity.Notice, 
+					"Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), 
+					false);
+				
+				_opusGlb.AuditAddRecord(null, opusAudit);
+			}
+
+			SetButtonsAndText();
+			_dialogResult = DialogResult.OK;
+		}
+
+        // from frmTVR2008.3.cs: CS0103 The name 'CalculateTotalHighCostAmount' does not exist in the current context
+        /// <summary>
+        /// ebRows holds the record IDs of subsidy type 0 treatments, highest price first. atbToUse
+        /// and stbToUse are consumed only inside the call, and its return value is not used here.
+        /// </summary>
+        private void UpdateGuiWithHighCostAndRefPrice(out decimal highCost)
+        {
+            DataSet dsRecord = _opusGlb.DentalWebService.GetPatientRecordsTVR2008ForHighCostCalculateAmount(_claim.PatientActor_ID);
+
+            List<int> ebRows = _claim.Treatments.Where(s => s.SubsidyType == 0).OrderByDescending(a => a.Price).ThenByDescending(a => a.Price).Select(t => t.Record_ID).ToList();
+
+            highCost = CalculateLocalHighCost(this.chkHighcostResetflag.Checked, dsRecord, _opusGlb.ActiveBusiness.BLID, ebRows);
+
+            this.txtOpusHighCostAmount.Text = highCost.ToString("n");
+
+            decimal totalEstimatedAmount = 0;
+            decimal totalRefPriceInClaim = 0;
+
+            decimal atbToUse = GetATBAmount();
+            decimal stbToUse = GetSTBAmount();
+            CalculateTotalHighCostAmount(ref totalEstimatedAmount, ref totalRefPriceInClaim, dsRecord, ebRows, chkHighcostResetflag.Checked, ref atbToUse, ref stbToUse, highCost);
+            this.txtRefPriceInClaim.Text = totalRefPriceInClaim.ToString("n");
+        }
+
+        // from frmTVR2008.3.cs: CS0103 The name 'CalculateEstimatedAmount' does not exist in the current context
+        /// <summary>
+        /// In the case of connection error to FK, we need to let the user decide if the ATB and STB should not be used
+        /// This depending on if the user have clicked Save with or without Validate
+        /// </summary>
+        /// <param name="estimatedAmountWithoutATB"></param>
+        /// <param name="errorCode"></param>
+        private void ResetATB_InForm(ref decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            // Does nothing unless an ATB or STB box is checked. Undefined and None return without
+            // asking. No_ATB drops the ATB without a question, because of short-circuit
+            // evaluation. Other codes ask the user, with Button3 as the default.
+            if (chkATB1.Checked || chkATB2.Checked || cbUseSTB.Checked)
+            {
+                if (errorCode == FKErrorResponseCode.Undefined || errorCode == FKErrorResponseCode.None)
+                    return;
+                
+                //327 - Tandvårdsbidrag går ej att använda
+                else if (errorCode == FKErrorResponseCode.No_ATB || OPUS.UI.General.UserMessage.ShowQuestion(this,
+                        "Det går just nu inte att kommunicera med försäkringskassan, det går därför inte att bekräfta att det finns något tandvårdsbidrag kvar att utnyttja.\nOm du väljer att spara denna ersättningsbegäran finns det ingen garanti för att patientens tandvårdsbidrag inte redan är utnyttjat. \nVill du ta bort utnyttjandet av patientens tandvårdsbidrag? \n(Ja - Sparas utan att tandvårdsbidraget utnyttjas just nu, Nej - Sparas med tandvårdsbidrag)",
+                        System.Windows.Forms.MessageBoxDefaultButton.Button3) == DialogResult.Yes)
+                {
+                    // _userPressed is false only while the boxes are cleared from code. Only ATB
+                    // is removed here: cbUseSTB stays checked.
+                    _userPressed = false;
+                    chkATB1.Checked = false;
+                    chkATB2.Checked = false;
+                    _userPressed = true;
+                    _claim.ATBUsageCount = 0;
+                    _claim.ATBAmount = 0;
+
+                    // Recomputes the estimate so the form reflects the removed ATB.
+                    CalculateEstimatedAmount(ref estimatedAmountWithoutATB);
+                }
+                else if (errorCode == FKErrorResponseCode.Undefined && OPUS.UI.General.UserMessage.ShowQuestion(this,
+                        "Du har valt att spara utan att validera, det går därför inte att bekräfta att det finns något tandvårdsbidrag kvar att utnyttja.\nOm du väljer att spara denna ersättningsbegäran finns det ingen garanti för att patientens tandvårdsbidrag inte redan är utnyttjat. \nVill du ta bort utnyttjandet av patientens tandvårdsbidrag? \n(Ja - Sparas utan att tandvårdsbidraget utnyttjas just nu, Nej - Sparas med tandvårdsbidrag)",
+                        System.Windows.Forms.MessageBoxDefaultButton.Button3) == DialogResult.Yes)
+                {
+                    _userPressed = false;
+                    chkATB1.Checked = false;
+                    chkATB2.Checked = false;
+                    _userPressed = true;
+                    _claim.ATBUsageCount = 0;
+                    _claim.ATBAmount = 0;
+
+                    CalculateEstimatedAmount(ref estimatedAmountWithoutATB);
+                }
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'SubmitClaim_V8' does not exist in the current context
+        private void SuperValidateTVR_V8(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V8(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V8(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V8(false, false);
+                        else
+                            SaveValidatedClaimRequest_V8(true, false);
+
+                        SubmitClaim_V8(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'ValidateRequest_V7' does not exist in the current context
+        private void SuperValidateTVR_V7(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V7(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V7(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V7(false, false);
+                        else
+                            SaveValidatedClaimRequest_V7(true, false);
+
+                        SubmitClaim_V7(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'ValidateRequest_V6' does not exist in the current context
+        private void SuperValidateTVR_V6(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V6(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V6(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V6(false, false);
+                        else
+                            SaveValidatedClaimRequest_V6(true, false);
+
+                        SubmitClaim_V6(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'ValidateRequest_V5' does not exist in the current context
+        private void SuperValidateTVR_V5(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V5(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V5(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V5(false, false);
+                        else
+                            SaveValidatedClaimRequest_V5(true, false);
+
+                        SubmitClaim_V5(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'CalculateEstimatedAmount' does not exist in the current context
+        private void SaveValidatedClaimRequest_V7(
+            bool createClaimRecord, bool showSaveMsg)
+        {
+            // Without a claim nothing is saved, the buttons are not refreshed and the form is not
+            // refilled.
+            if (_claim.HasClaim)
+            {
+                // A request ID is given only once, so saving again keeps the same ID.
+                if (_claim.RequestID == System.Guid.Empty)
+                    _claim.RequestID = System.Guid.NewGuid();
+
+                // The claim object takes the current ATB and STB values before the response is
+                // built or saved, so the stored record matches the form.
+                _claim.ATBUsageCount = GetATBUsageCount();
+                _claim.ATBUsageCountVersion = GetATBUsageCountVersion();
+                _claim.ATBAmount = GetATBAmount();
+                _claim.STBAmount = GetSTBAmount();
+                _claim.STBCause = GetSTBCause();
+
+                // When no validation response exists yet, an empty response is built from the
+                // estimated amount. Its claimamount is what gets stored as the claim amount below.
+                if (claimResponse5Type_V7 == null)
+                {
+                    // CalculateEstimatedAmount is given this local by ref, but only its return
+                    // value is used to build the response.
+                    decimal estimatedAmount = 0;
+                    claimResponse5Type_V7
+                        = GetEmptyResponseType_V7(
+                            CalculateEstimatedAmount(ref estimatedAmount));
+                }
+
+                if (createClaimRecord)
+                {
+                    int actorID = 0;
+                    decimal ATBAmount = GetATBAmount();
+                    decimal stbAmount = GetSTBAmount();
+
+                    // First() throws when the claim has no treatments, so a new claim record needs
+                    // at least one treatment. The first treatment's date is the one written into
+                    // the comment and the journal text.
+                    string treatmentDate = _claim.Treatments.First().TreatmentDate.ToShortDateString();
+                    string comment = "Ersättningsbegäran för behandling utförd " + treatmentDate;
+                    // An amount of zero is left out of the comment. For example, ATB 500 with STB
+                    // 0 gives "..., ATB: 500 kr".
+                    if (ATBAmount != 0)
+                        comment = comment + ", ATB: " + ATBAmount.ToString() + " kr";
+                    if (stbAmount != 0)
+                        comment = comment + ", STB: " + stbAmount.ToString() + " kr";
+
+                    string journalText = "Ersättningsbegäran från patient "
+                        + _opusGlb.ActiveCustomer.DisplayedName
+                        + ", pat.nr. " + _opusGlb.ActiveCustomer.CustomerNumber
+                        + " för behandling utförd " + treatmentDate;
+
+                    // Customer number -32000 is looked up to find a counterpart actor; if no
+                    // Customer row comes back, actorID stays 0 and the claim is still saved with
+                    // that value.
+                    DataSet dsCustomers = _opusGlb.MainWebService.GetCustomerByCustomerNo(-32000);
+                    if (dsCustomers.Tables["Customer"].Rows.Count > 0)
+                        actorID = dsCustomers.FirstRowOrDefault<int>("Customer", "ActorID");
+
+                    // A claim that came from a pre-assessment is marked Connected once its claim
+                    // record is created. Claims whose status is None keep it.
+                    if (_claim.PreAssessmentClaimStatus != OPUS.Main.PreAssessmentClaimStatusType.None)
+                        _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Connected;
+
+                    decimal stepAmount = GetSTEAmount();
+                    // The first bool argument is false for reimbursement claims; the
+                    // pre-assessment saves pass true.
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V7(_claim.dsTVR,
+                        claimResponse5Type_V7,
+                        _opusGlb.ActiveEmployee.ELID,
+                        _opusGlb.ActiveBusiness.BLID,
+                        _opusGlb.ActiveCustomer.ActorID,
+                        actorID,
+                        comment,
+                        journalText,
+                        _opusGlb.ActiveUser.UserID,
+                        claimResponse5Type_V7.claimamount,
+                        ATBAmount,
+                        false,
+                        stbAmount,
+                        stepAmount);
+
+                    _dialogResult = DialogResult.OK;
+                }
+                else
+                {
+                    // Updating an existing record sends only the dataset and response; comment,
+                    // journal and amounts are left as they were when the record was created.
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V7(_claim.dsTVR, claimResponse5Type_V7);
+                    _dialogResult = DialogResult.OK;
+                }
+
+                if (showSaveMsg)
+                {
+                    // A positive SeClaimMessageID is taken as proof that the save succeeded.
+                    if (_claim.SeClaimMessageID > 0)
+                        UI.General.UserMessage.ShowInformation(this, "Ersättningsbegäran är sparad");
+                    else
+                        UI.General.UserMessage.ShowWarning("Ersättningsbegäran sparades ej");
+                }
+
+                SetButtonsAndText();
+
+                // HasClaim is checked again after the save before the form is refilled from the
+                // claim.
+                if (_claim.HasClaim)
+                {
+                    fillFormData(_claim);
+                }
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'SubmitClaim_V4' does not exist in the current context
+        private void SuperValidateTVR_V4(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V4(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V4(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V4(false, false);
+                        else
+                            SaveValidatedClaimRequest_V4(true, false);
+
+                        SubmitClaim_V4(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'ValidateRequest_V3' does not exist in the current context
+        private void SuperValidateTVR_V3(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                // Here the current ATB amount is read through GetATBAmountFromGUI, not
+                // GetATBAmount as in the V2 path. Keep each version path consistent with what its
+                // own save step stored in _claim.ATBAmount.
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V3(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V3(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V3(false, false);
+                        else
+                            SaveValidatedClaimRequest_V3(true, false);
+
+                        SubmitClaim_V3(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'ValidateRequest_V2' does not exist in the current context
+        private void SuperValidateTVR_V2(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            // Nothing is validated, saved or submitted unless Check14DayRule passes; the form then
+            // stays open.
+            if (Check14DayRule())
+            {
+                // A claim that already carries a validation date is submitted without validating
+                // again, but only while the stored ATB amount still equals the current one. Any
+                // change in ATB forces a new validation and save before submitting.
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmount())
+                {
+                    SubmitClaim_V2(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V2(true, false))
+                    {
+                        // An already stored claim that is not tied to a pre-assessment, or is only
+                        // connected to one, is updated in place. Otherwise the full claim record
+                        // is created with comment, journal text and amounts.
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V2(false, false);
+                        else
+                            SaveValidatedClaimRequest_V2(true, false);
+
+                        // Submit follows the save so the request carries the validated, stored
+                        // state. The dialog result is taken from _dialogResult, which the save
+                        // step sets to OK.
+                        SubmitClaim_V2(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'SendPreAssessmentClaimRequest_V4' does not exist in the current context
+        private void SendPreAssessmentClaimRequest(
+            ref General.frmSynchronousStatusInfo frmInfo)
+        {
+            // Dispatches on the configured agency service version: V08_00 maps to the _V2 methods
+            // and each later version to the next suffix, up to V14_00 and _V8. For any other
+            // version value nothing is sent and no message is shown.
+            if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V08_00)
+            {
+                SendPreAssessmentClaimRequest_V2(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V09_00)
+            {
+                SendPreAssessmentClaimRequest_V3(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V10_00)
+            {
+                SendPreAssessmentClaimRequest_V4(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V11_00)
+            {
+                SendPreAssessmentClaimRequest_V5(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V12_00)
+            {
+                SendPreAssessmentClaimRequest_V6(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V13_00)
+            {
+                SendPreAssessmentClaimRequest_V7(ref frmInfo);
+            }
+            else if (_opusGlb.App.FKServiceVersion == BusinessLogic.Enums.FKServiceVersion.V14_00)
+            {
+                SendPreAssessmentClaimRequest_V8(ref frmInfo);
+            }
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'CalculateEstimatedAmount' does not exist in the current context
+        private void SaveValidatedClaimRequest_V8(
+            bool createClaimRecord, bool showSaveMsg)
+        {
+            if (_claim.HasClaim)
+            {
+                if (_claim.RequestID == System.Guid.Empty)
+                    _claim.RequestID = System.Guid.NewGuid();
+
+                _claim.ATBUsageCount = GetATBUsageCount();
+                _claim.ATBUsageCountVersion = GetATBUsageCountVersion();
+                _claim.ATBAmount = GetATBAmount();
+                _claim.STBAmount = GetSTBAmount();
+                _claim.STBCause = GetSTBCause();
+                // V8 also copies the treatment location and provider role from the combo boxes
+                // into the claim before saving.
+                SetV8Parameters();
+
+                if (claimResponse6Type_V8 == null)
+                {
+                    decimal estimatedAmount = 0;
+                    claimResponse6Type_V8
+                        = GetEmptyResponseType_V8(
+                            CalculateEstimatedAmount(ref estimatedAmount));
+                }
+
+                if (createClaimRecord)
+                {
+                    int actorID = 0;
+                    decimal ATBAmount = GetATBAmount();
+                    decimal stbAmount = GetSTBAmount();
+                    string treatmentDate = _claim.Treatments.First().TreatmentDate.ToShortDateString();
+                    string comment = "Ersättningsbegäran för behandling utförd " + treatmentDate;
+                    
+                    if (ATBAmount != 0)
+                        comment = comment + ", ATB: " + ATBAmount.ToString() + " kr";
+
+                    if (stbAmount != 0)
+                        comment = comment + ", STB: " + stbAmount.ToString() + " kr";
+
+                    string journalText = "Ersättningsbegäran från patient "
+                        + _opusGlb.ActiveCustomer.DisplayedName
+                        + ", pat.nr. " + _opusGlb.ActiveCustomer.CustomerNumber
+                        + " för behandling utförd " + treatmentDate;
+
+                    // Customer number -32000 is looked up to find a counterpart actor; if no
+                    // Customer row comes back, actorID stays 0 and the claim is still saved with
+                    // that value.
+                    DataSet dsCustomers = _opusGlb.MainWebService.GetCustomerByCustomerNo(-32000);
+                    if (dsCustomers.Tables["Customer"].Rows.Count > 0)
+                        actorID = dsCustomers.FirstRowOrDefault<int>("Customer", "ActorID");
+
+                    if (_claim.PreAssessmentClaimStatus != OPUS.Main.PreAssessmentClaimStatusType.None)
+                        _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Connected;
+
+                    decimal stepAmount = GetSTEAmount();
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V8(_claim.dsTVR,
+                        claimResponse6Type_V8,
+                        _opusGlb.ActiveEmployee.ELID,
+                        _opusGlb.ActiveBusiness.BLID,
+                        _opusGlb.ActiveCustomer.ActorID,
+                        actorID,
+                        comment,
+                        journalText,
+                        _opusGlb.ActiveUser.UserID,
+                        claimResponse6Type_V8.claimamount,
+                        ATBAmount,
+                        false,
+                        stbAmount,
+                        stepAmount);
+
+                    _dialogResult = DialogResult.OK;
+                }
+                else
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V8(_claim.dsTVR, claimResponse6Type_V8);
+                    _dialogResult = DialogResult.OK;
+                }
+
+                if (showSaveMsg)
+                {
+                    if (_claim.SeClaimMessageID > 0)
+                        UI.General.UserMessage.ShowInformation(this, "Ersättningsbegäran är sparad");
+                    else
+                        UI.General.UserMessage.ShowWarning("Ersättningsbegäran sparades ej");
+                }
+
+                SetButtonsAndText();
+
+                if (_claim.HasClaim)
+                {
+                    fillFormData(_claim);
+                }
+            }
+        }
+
+        // from frmTVR2008.5.2.cs: CS1061 'frmTVR2008' does not contain a definition for 'OpenFKFileManagement' and no accessible ex
+        private void btnFKFileStatusInfo_Click(object sender, EventArgs e)
+        {
+            this.OpenFKFileManagement(true, getPermissionForActiveBusiness());
+        }
+
+        // from frmTVR2008.5.2.cs: CS1061 'frmTVR2008' does not contain a definition for 'OpenFKFileManagement' and no accessible ex
+        private void btnAttachment_Click(object sender, EventArgs e)
+        {
+            this.OpenFKFileManagement(false, getPermissionForActiveBusiness());
+        }
+
+        // from frmTVR2008.5.2.cs: CS0103 The name 'TandenGetMessage' does not exist in the current context
+        private void GetMessage()
+        {
+            if (!_claim.HasClaim)
+            {
+                return;
+            }
+            if (_claim.RequestID == Guid.Empty)
+            {
+                return;
+            }
+            FKResponseResultType previousResult = _claim.FKResponseResultType;
+            // A claim that was submitted and already has an accepted answer is not fetched again,
+            // which keeps the stored answer from being overwritten.
+            if (_claim.SubmittedDate > DateTime.MinValue)
+            {
+                if (previousResult == FKResponseResultType.Accepted || previousResult == FKResponseResultType.AcceptedWithSuspicion)
+                {
+                    UserMessage.ShowWarning("Det finns redan ett godkänt svar på denna begäran!\nSvar kommer inte att hämtas på nytt.");
+                    return;
+                }
+            }
+
+            Cursor = Cursors.WaitCursor;
+
+            Guid tempRequestID = _claim.RequestID;
+            int tandvardsIntygsID = _claim.SeClaimMessageID;
+            int businessID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
+            string orgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
+            string clinicID = ((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo;
+
+            // The first call passes false and only reads the current result. The full fetch and
+            // response processing run only when the result differs from what is stored.
+            var result = TandenGetMessage(tempRequestID, orgNo, clinicID);
+
+            // if updated answer from fk
+            if (result != previousResult)
+            {
+                TandenGetMessageAndProcessClaimResponses(tempRequestID, businessID, orgNo, clinicID, ref result);
+
+                // Process the claimed response
+                // Update the form using the newly arrived claimresponse
+                fillFormData(tandvardsIntygsID);
+            }
+        }
+
+        // from frmTVR2008.cs: CS1061 'frmTVR2008' does not contain a definition for 'SaveValidatedPreassessmentRequest_V3' and
+        private void SaveValidatedPreassessmentRequest()
+        {
+            // Dispatches on FK service version. A version not listed here does nothing.
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_03)
+            {
+                this.SaveValidatedPreassessmentRequest_V2();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_09)
+            {
+                this.SaveValidatedPreassessmentRequest_V3();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2010_03)
+            {
+                this.SaveValidatedPreassessmentRequest_V4();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2012_10)
+            {
+                this.SaveValidatedPreassessmentRequest_V5();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2014_02)
+            {
+                this.SaveValidatedPreassessmentRequest_V6();
+                return;
+            }
+            if (_opusGlb.App.FKServiceVersion == FKServiceVersion.V2018_04)
+            {
+                SaveValidatedPreassessmentRequest_V7();
+                return;
+            }
+            if (_opusGlb.App.FKServiceVersion == FKServiceVersion.V2023_01)
+            {
+                SaveValidatedPreassessmentRequest_V8();
+                return;
+            }
+        }
+
+        // from frmTVR2008.cs: CS0103 The name 'CalculateEstimatedAmount' does not exist in the current context
+        private void SaveClaim_V8()
+        {
+            // Save gui stuff
+            if (claimResponse6Type_V8 == null)
+            {
+                // Runs only when no V8 response exists yet. An empty response is built from the
+                // estimated amount, and the claim is saved as unvalidated. Personal numbers are
+                // stored without hyphens.
+                decimal estAmt = 0;
+                claimResponse6Type_V8 = GetEmptyResponseType_V8(CalculateEstimatedAmount(ref estAmt));
+                _claim.SaveDataAsUnvalidated_V3(int.Parse(_opusGlb.ActiveBusiness.ClinicNo),
+                                    _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", ""),
+                                    GetPatientPersonalNo(_claim.PatientActor_ID).Replace("-", ""),
+                                    GetATBAmount(), GetATBUsageCount(), GetATBUsageCountVersion(), _teethCount, _untreatedTeethCount,
+                                    GetSTBAmount(), GetSTBCause()
+                                    );
+                // Need a seClaimMessageID
+                if (_claim.SeClaimMessageID < 0) _claim.SetAdded(true, false, false, false);
+            }
+
+            PreAssessmentClaimStatusType status = _claim.PreAssessmentClaimStatus;
+
+            if (_claim.SeClaimMessageID > 0)// Is an update not new
+            {
+                // Only New or Denied pre-assessments reuse the existing row. Any other status
+                // falls through to the call below, which passes true as the first argument.
+                if (status == PreAssessmentClaimStatusType.New ||
+                    status == PreAssessmentClaimStatusType.Denied)
+                {
+                    SaveValidatedClaimRequest_V8(false, true);
+                    return; // Prevent creation of new row
+                }
+            }
+            SaveValidatedClaimRequest_V8(true, true);
+        }
+
+        // from frmTVR2008.cs: CS0103 The name 'UpdateSio10T' does not exist in the current context
+        private void cmdSuperValidateTVR_Click(object sender, EventArgs e)
+        {
+            // Sio10T must be refreshed from the validation service before it is applied. If the
+            // refresh fails, nothing else runs.
+            if (!UpdateSio10T())
+            {
+                UserMessage.ShowWarning(SioValidatorHelper.ValidationServiceIsOfflineTryAgain);
+                return;
+            }
+            ApplySio10T();
+            cmdSuperValidateTVR.Enabled = false;
+            var frmInfo = new frmSynchronousStatusInfo(1);
+            try
+            {
+                // Checks run in this order and stop at the first failure. The tooth count is
+                // checked with true here, while saving a pre-assessment passes false. The STB
+                // check runs only when STB is ticked.
+                if (!ShouldATBBeUsed()) return;
+                if (!CheckSTBAmountAndGroup()) return;
+                if (!verifyToothCount(true)) return;
+                if (cbUseSTB.Checked)
+                {
+                    if (!IsSTBOk()) return;                    
+                }
+                if (_claim.HasClaim)
+                {
+                    // frmInfo is passed by ref, so the version-specific method may replace or
+                    // close it. Here it is closed only when an exception is caught.
+                    SuperValidateTVR(ref frmInfo);
+                }
+            }
+            catch (Exception ex)
+            {
+                frmInfo.Close();
+                HandleError(ex);
+            }
+        }
+
+        // from frmTVR2008.3.cs: CS0103 The name 'ResetATB_InForm' does not exist in the current context
+        private void SetClaimResponseIfNull_V6(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse4Type_V6 == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        // from frmTVR2008.3.cs: CS0103 The name 'ResetATB_InForm' does not exist in the current context
+        private void SetClaimResponseIfNull_V5(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse4Type_V5 == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        // from frmTVR2008.3.cs: CS0103 The name 'ResetATB_InForm' does not exist in the current context
+        private void SetClaimResponseIfNull_V4(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse4Type == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        // from frmTVR2008.3.cs: CS0103 The name 'ResetATB_InForm' does not exist in the current context
+        private void SetClaimResponseIfNull_V3(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse3Type == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        // from frmTVR2008.3.cs: CS0103 The name 'ResetATB_InForm' does not exist in the current context
+        /// <summary>
+        /// Each SetClaimResponseIfNull variant differs only in which response field it tests. All
+        /// of them always set _validatedTested, whether or not a response exists.
+        /// </summary>
+        private void SetClaimResponseIfNull_V2(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse2Type == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        // from frmTVR2008.3.cs: CS0103 The name 'ResetATB_InForm' does not exist in the current context
+        private void SetClaimResponseIfNull_V8(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse6Type_V8 == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        // from frmTVR2008.3.cs: CS0103 The name 'ResetATB_InForm' does not exist in the current context
+        private void SetClaimResponseIfNull_V7(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse5Type_V7 == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        // from frmTVR2008.4.2.cs: CS0103 The name 'SendPreAssessmentClaimRequest' does not exist in the current context
+        private void SendPreAssessmentRequest()
+        {
+            // The status window is created before the send so the catch can close it before the
+            // error is handled. If verifyToothCount fails, the send is skipped and the window is
+            // left to the caller of the send path.
+            General.frmSynchronousStatusInfo f
+                = new General.frmSynchronousStatusInfo(1);
+            try
+            {
+                // The argument false is passed to the tooth-count check; the request is sent only
+                // when the check returns true.
+                if (verifyToothCount(false))
+                    SendPreAssessmentClaimRequest(ref f);
+            }
+            catch (System.Exception error)
+            {
+                f.Close();
+                HandleError(error);
+            }
+        }
+
+        // from frmTVR2008.cs: CS1061 'frmTVR2008' does not contain a definition for 'SuperValidateTVR_V2' and no accessible ext
+        private void SuperValidateTVR(ref frmSynchronousStatusInfo frmInfo)
+        {
+            // Dispatches on FK service version. A version not listed here does nothing.
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_03)
+            {
+                this.SuperValidateTVR_V2(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_09)
+            {
+                this.SuperValidateTVR_V3(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2010_03)
+            {
+                this.SuperValidateTVR_V4(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2012_10)
+            {
+                this.SuperValidateTVR_V5(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2014_02)
+            {
+                this.SuperValidateTVR_V6(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2018_04)
+            {
+                this.SuperValidateTVR_V7(ref frmInfo);
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2023_01)
+            {
+                this.SuperValidateTVR_V8(ref frmInfo);
+                return;
+            }
+        }
+
+        // from frmTVR2008.cs: CS1061 'frmTVR2008' does not contain a definition for 'SaveValidatedPreassessmentRequest' and no
+        private void cmdSavePreassessment_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                if (!CheckSTBAmountAndGroup()) return;
+                if (!verifyToothCount(false)) return;
+                // Nothing happens without a claim. Answering No saves the pre-assessment locally
+                // without sending it to FK.
+                if (_claim.HasClaim)
+                {
+                    if (UserMessage.ShowQuestion(this, "Opus rekommenderar att skicka in förhandsprövningen till FK!\nVill du skicka förhandsprövningen till FK nu?") == DialogResult.Yes)
+                    {
+                        this.SendPreAssessmentRequest();                    
+                    }
+                    else
+                    {
+                        this.SaveValidatedPreassessmentRequest();
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
+
+        // from frmTVR2008.cs: CS0103 The name 'GetMessage' does not exist in the current context
+        private void cmdGetMessage_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                GetMessage();
+                this.Cursor = Cursors.Default;
+            }
+            catch (Exception ex)
+            {
+                // The cursor is reset on both paths, since GetMessage may leave it changed.
+                this.Cursor = Cursors.Default;
+                this.HandleError(ex);
+            }
+        }
+
+        // from frmTVR2008.cs: CS1061 'frmTVR2008' does not contain a definition for 'SendPreAssessmentRequest' and no accessibl
+        private void cmdSubmitPreassessment_Click(object sender, EventArgs e)
+        {
+            this.SendPreAssessmentRequest();
+        }
+
+        // from frmTVR2008.Written.cs: written; dispatches to SaveValidatedClaimRequest_V3/_V4/_V7 (waiting)
+        private void SaveValidatedClaimRequest(bool createClaimRecord, bool showSaveMsg)
+        {
+            switch (_opusGlb.App.FKServiceVersion)
+            {
+                case FKServiceVersion.VersionFKInterface2ab_1: SaveValidatedClaimRequest_V2(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2ab_2: SaveValidatedClaimRequest_V3(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_1: SaveValidatedClaimRequest_V4(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_2: SaveValidatedClaimRequest_V5(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_3: SaveValidatedClaimRequest_V6(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_5: SaveValidatedClaimRequest_V7(createClaimRecord, showSaveMsg); break;
+            }
+        }
+
+        // from frmTVR2008.Written.cs: written; dispatches to the waiting ValidateRequest_V2..V8
+        /// <summary>Validates with the web method of the active FK version (_V2 .. _V8).</summary>
+        private bool ValidateRequest(bool showContinueMessage, bool showValidatedOkMsg)
+        {
+            switch (_opusGlb.App.FKServiceVersion)
+            {
+                case FKServiceVersion.VersionFKInterface2ab_1: return ValidateRequest_V2(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2ab_2: return ValidateRequest_V3(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_1: return ValidateRequest_V4(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_2: return ValidateRequest_V5(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_3: return ValidateRequest_V6(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_5: return ValidateRequest_V7(showContinueMessage, showValidatedOkMsg);
+                case FKServiceVersion.VersionFKInterface2b_8: return ValidateRequest_V8(showContinueMessage, showValidatedOkMsg);
+            }
+            return false;
+        }
+
+        // from frmTVR2008.Written.cs: written; SubmitClaim_V2..V8 wait (CalculateEstimatedAmount: _objService, 007's IClassicService.GetDentalCompensationSumTVR2008 waits in IClassicService.Forms.cs; UISeTVR2008.TandenSubmitAndSaveClaimRequest_V4/_V8 wait)
+        private void btnSubmitClaim_Click(object sender, EventArgs e)
+        {
+            frmSynchronousStatusInfo frm = new frmSynchronousStatusInfo(1);
+            try
+            {
+                switch (_opusGlb.App.FKServiceVersion)
+                {
+                    case FKServiceVersion.VersionFKInterface2ab_1: SubmitClaim_V2(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2ab_2: SubmitClaim_V3(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_1: SubmitClaim_V4(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_2: SubmitClaim_V5(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_3: SubmitClaim_V6(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_5: SubmitClaim_V7(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_8: SubmitClaim_V8(ref frm); break;
+                }
+            }
+            catch (Exception ex)
+            {
+                frm.Close();
+                HandleError(ex);
+            }
+        }
+
+        // from frmTVR2008.Written.cs: written; SaveClaim_V8 and ValidateRequest_Vn wait
+        private void cmdSave_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                if (_opusGlb.App.FKServiceVersion == FKServiceVersion.VersionFKInterface2b_8)
+                    SaveClaim_V8();
+                else if (ValidateRequest(false, false))
+                    SaveValidatedClaimRequest(true, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        // from frmTVR2008.Written.cs: written; as btnValidateRequest_Click
+        private void cmdValidatePreassessment_Click(object sender, EventArgs e)
+        {
+            ValidateRequest(true, true);
+        }
+
+        // from frmTVR2008.Written.cs: written; ValidateRequest_V2..V8 (UISeTVR2008.ValidateRequest_Vn wait in the .Tanden.Waits pieces)
+        private void btnValidateRequest_Click(object sender, EventArgs e)
+        {
+            ValidateRequest(true, true);
+        }
+
+    }
+}

@@ -1,0 +1,174 @@
+// Written from its uses (s6): the piece of frmTVR2008 that held its fields, constructors, fillFormData, the
+// handlers frmTVR2008.2.Designer.cs wires and the GUI mode setters stood nowhere. The constructors are the two
+// forms the callers use (UISeTVR2008.OpenTVR2008: a saved claim by its SeClaimMessageID, or new journal rows by
+// their record IDs); the claim is loaded through 009 DentalWebService's GetClaimMessageByID_V8 /
+// GetNewClaimMessageByRecordID_V8 into 022's SeClaimMessage, which the other pieces read as _claim.
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Windows.Forms;
+using OPUS.BusinessLogic.Enums;
+using OPUS.BusinessLogic.Extensions;
+using OPUS.BusinessLogic.Migrated.OPUS.Data.Dental;
+using OPUS.Global;
+using OPUS.Main;
+using OPUS.UI.General;
+
+namespace OPUS.UI.Dental
+{
+    public partial class frmTVR2008 : frmBase
+    {
+        private FKClaimMode _claimMode;
+        private PatientHandler _ph;
+        private int _tvrID = -1;
+        private List<int> _recordIDs;
+        // false while ATB boxes are set from code (SetUsedATB, SetATBCheckedOnAmount), so their handler ignores it
+        private bool _userPressed = true;
+        private bool _validatedTested;
+        private bool _treatmentPeriodChecked;
+        private bool loadedSTB;
+        private decimal _maxSTBToUse;
+        private decimal _STBamountAvailable;
+        private int _teethCount;
+        private int _untreatedTeethCount;
+        private DataSet dsFkPatient;
+
+        public frmTVR2008(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
+            : this(patientHandler, claimMode)
+        {
+            _tvrID = tvrID;
+            fillFormData(tvrID);
+        }
+
+        public frmTVR2008(List<int> recordIDs, PatientHandler patientHandler, FKClaimMode claimMode)
+            : this(patientHandler, claimMode)
+        {
+            _recordIDs = recordIDs;
+            fillFormData(new SeClaimMessage(_opusGlb.DentalWebService.GetNewClaimMessageByRecordID_V8(recordIDs)));
+        }
+
+        private frmTVR2008(PatientHandler patientHandler, FKClaimMode claimMode)
+        {
+            InitializeComponent();
+            _opusGlb = OpusGlobal.Instance();
+            _uiTVR2008Dental = new UISeTVR2008();
+            _ph = patientHandler;
+            _claimMode = claimMode;
+            _dialogResult = DialogResult.Cancel;
+        }
+
+        /// <summary>Loads the saved claim by its SeClaimMessageID and shows it.</summary>
+        private void fillFormData(int seClaimMessageID)
+        {
+            _tvrID = seClaimMessageID;
+            fillFormData(new SeClaimMessage(_opusGlb.DentalWebService.GetClaimMessageByID_V8(seClaimMessageID)));
+        }
+
+        /// <summary>
+        /// Shows the claim: the patient, the treatment rows, the stored amounts, notes and FK answer, then the
+        /// ATB/STB state and the buttons of the claim mode.
+        /// </summary>
+        private void fillFormData(SeClaimMessage claim)
+        {
+            _claim = claim;
+            if (_ph != null && _ph.Data != null)
+            {
+                lblPersonalNo.Text = _ph.Data.DisplayedPersonalNo;
+                lblPatientname.Text = _ph.Data.DisplayedName;
+            }
+            gridTVRRows.DataSource = _claim.ClaimMessageTreatmentsTable;
+            if (_claim.HasClaim)
+            {
+                _teethCount = _claim.TeethCount;
+                _untreatedTeethCount = _claim.UntreatedTeethCount;
+                txtTeethCount.Text = _teethCount.ToString();
+                txtUntreatedTeethCount.Text = _untreatedTeethCount.ToString();
+                txtNotes.Text = _claim.Notes;
+                txtLateSendingReason.Text = _claim.LateReason;
+                txtPreAssessmentReason.Text = _claim.PreAssessmentReason;
+                txtClaimID.Text = _claim.ClaimID;
+                txtClaimAmount.Text = _claim.ClaimAmount.ToString("0.00");
+                txtClaimAmountResult.Text = _claim.ClaimAmountResult.ToString("0.00");
+                txtFKResponseMessage.Text = GetResponseMessageText(_claim.FKResponseResultType, _claim.FKResponseMessage);
+                chkValidated.Checked = _claim.Validated;
+                chkSent.Checked = _claim.SubmittedDate > DateTime.MinValue;
+                chkFKResponse.Checked = _claim.FKResponseDate > DateTime.MinValue;
+                chkHighcostResetflag.Checked = _claim.HighCostResetFlag;
+            }
+            SetUsedATB();
+            SetUsedSTB();
+            SetButtonsAndText();
+        }
+
+        private Permission getPermissionForActiveBusiness()
+        {
+            return _opusGlb.ActiveBusiness.ActorID == _claim.FirstClaimRow.NotDBNull<int>("Business_ID") ? Permission.Modify : Permission.Read;
+        }
+
+        private void SetRegularValidateSubmitGUI()
+        {
+            this.Text = "Ersättningsbegäran";
+            btnValidateRequest.Visible = true;
+            btnSubmitClaim.Visible = true;
+            cmdSave.Visible = true;
+            cmdValidatePreassessment.Visible = false;
+            cmdSubmitPreassessment.Visible = false;
+            cmdSavePreassessment.Visible = false;
+        }
+
+        private void SetValidatePreAssessmentGUI()
+        {
+            this.Text = "Förhandsprövning";
+            btnValidateRequest.Visible = false;
+            btnSubmitClaim.Visible = false;
+            cmdSave.Visible = false;
+            cmdValidatePreassessment.Visible = true;
+            cmdSubmitPreassessment.Visible = true;
+            cmdSavePreassessment.Visible = true;
+            dtpPlannedTreatmentDate.Visible = lblPlannedTreatmentDate.Visible = true;
+        }
+
+        private void SetPreAssessmentValidateSubmitGUI()
+        {
+            SetValidatePreAssessmentGUI();
+            btnSubmitClaim.Visible = true;
+        }
+
+        private void SetValidateCostEstimateGUI()
+        {
+            this.Text = "Kostnadsförslag";
+            btnValidateRequest.Visible = true;
+            btnSubmitClaim.Visible = false;
+            cmdSave.Visible = false;
+            cmdValidatePreassessment.Visible = false;
+            cmdSubmitPreassessment.Visible = false;
+            cmdSavePreassessment.Visible = false;
+        }
+
+        private void SetValidateOnlyGUI()
+        {
+            SetValidateCostEstimateGUI();
+            this.Text = "Validering";
+        }
+
+        private void btnClose_Click(object sender, EventArgs e)
+        {
+            this.DialogResult = _dialogResult;
+            Close();
+        }
+
+        private void txtTeeth_KeyPress(object sender, KeyPressEventArgs e)
+        {
+            e.Handled = !char.IsDigit(e.KeyChar) && !char.IsControl(e.KeyChar);
+        }
+
+        private void chkATB_CheckedChanged(object sender, EventArgs e)
+        {
+            if (!_userPressed)
+                return;
+            _ph.FkPatientData.ATB1Reserved = chkATB1.Checked;
+            _ph.FkPatientData.ATB2Reserved = chkATB2.Checked;
+        }
+
+    }
+}
