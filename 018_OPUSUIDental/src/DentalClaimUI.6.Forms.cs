@@ -1,6 +1,6 @@
 // Members moved unchanged out of DentalClaimUI.6.cs that open FK claim screens: frmSeTVR2008Conditions, frmSeTVR2008ToothPosition,
-// frmCertificate, frmCertificateList and frmDentalCareContract stand nowhere (not in the first commit); frmTVR2008List,
-// frmSubscription2008List and frmTVR2008 (its 3-argument constructor) are left out of 018.
+// frmCertificate, frmCertificateList and frmDentalCareContract stand nowhere (not in the first commit); frmTVR2008List
+// and frmSubscription2008List are left out of 018 (the OpenTVR2008 openers are back in DentalClaimUI.6.cs: frmTVR2008 builds).
 using System;
 using System.Data;
 using System.Collections.Generic;
@@ -19,28 +19,6 @@ namespace OPUS.UI.Dental
 {
 	public partial class UISeTVR2008 : BaseUI
     {
-		public DialogResult OpenTVR2008(List<OpusTVR2008ClassType> jrID, PatientHandler patientHandler, OPUS.Main.FKClaimMode claimMode)
-		{
-			// If the first entry already has a claim message, that claim alone is opened and the
-			// rest are ignored. Otherwise a new claim is built from all record IDs. An empty list
-			// returns Cancel.
-			if (jrID.Count > 0)
-			{
-				OpusTVR2008ClassType first = jrID[0];
-				if (first.SeClaimMessageID != 0)
-					return OpenTVR2008(first.SeClaimMessageID, patientHandler, claimMode);
-				else
-				{
-					List<int> recordIDlist = new List<int>();
-					foreach (OpusTVR2008ClassType tp in jrID)
-						recordIDlist.Add(tp.RecordID);
-
-					frmTVR2008 f = new frmTVR2008(recordIDlist, patientHandler, claimMode);
-					return f.ShowDialog();
-				}
-			}
-			return DialogResult.Cancel;
-		}
 
         public OpusDialogResult OpenSeDentalCareContract(int businessID, int patientID)
         {
@@ -60,19 +38,6 @@ namespace OPUS.UI.Dental
             frmSubscription2008List dcc = new frmSubscription2008List();
             return dcc.ShowDialog();
         }
-
-		public DialogResult OpenTVR2008(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
-		{
-			frmTVR2008 tvr = new frmTVR2008(tvrID, patientHandler, claimMode);
-			return tvr.ShowDialog();
-		}
-
-		public DialogResult OpenTVR2008(Form mdiparent, int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
-		{
-			Form tvr = new frmTVR2008(tvrID, patientHandler, claimMode);
-			tvr.MdiParent  = mdiparent;
-			return tvr.ShowDialog();
-		}
 
         public Form GetDentalCareContract2008ListForm()
 		{

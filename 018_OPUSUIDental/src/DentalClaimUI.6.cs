@@ -141,6 +141,42 @@ namespace OPUS.UI.Dental
 			frmSeFKPatientActor fspa=new frmSeFKPatientActor(actorID);
 			fspa.ShowDialog(senderForm);
 		}
+
+		public DialogResult OpenTVR2008(List<OpusTVR2008ClassType> jrID, PatientHandler patientHandler, OPUS.Main.FKClaimMode claimMode)
+		{
+			// If the first entry already has a claim message, that claim alone is opened and the
+			// rest are ignored. Otherwise a new claim is built from all record IDs. An empty list
+			// returns Cancel.
+			if (jrID.Count > 0)
+			{
+				OpusTVR2008ClassType first = jrID[0];
+				if (first.SeClaimMessageID != 0)
+					return OpenTVR2008(first.SeClaimMessageID, patientHandler, claimMode);
+				else
+				{
+					List<int> recordIDlist = new List<int>();
+					foreach (OpusTVR2008ClassType tp in jrID)
+						recordIDlist.Add(tp.RecordID);
+
+					frmTVR2008 f = new frmTVR2008(recordIDlist, patientHandler, claimMode);
+					return f.ShowDialog();
+				}
+			}
+			return DialogResult.Cancel;
+		}
+
+		public DialogResult OpenTVR2008(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
+		{
+			frmTVR2008 tvr = new frmTVR2008(tvrID, patientHandler, claimMode);
+			return tvr.ShowDialog();
+		}
+
+		public DialogResult OpenTVR2008(Form mdiparent, int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
+		{
+			Form tvr = new frmTVR2008(tvrID, patientHandler, claimMode);
+			tvr.MdiParent  = mdiparent;
+			return tvr.ShowDialog();
+		}
 	}
 
 

@@ -1700,6 +1700,67 @@ namespace OPUS.UI.Dental
             base.Dispose(disposing);
         }
 
+        private void OpenTVR()
+        {
+            if (this.gridReimbursedClaim.CurrentCell == null)
+            {
+                return;
+            }
+
+            int seClaimMessageID = 0;
+            int patientActorID = 0;
+
+            DataRowView drw = (DataRowView)this.gridReimbursedClaim.CurrentCell.OwningRow.DataBoundItem;
+
+            // A row without a local claim message ID is resolved through its ClaimID. A result
+            // below 1 stops the operation with a warning.
+            if (drw["SEClaimMessageID"] == System.DBNull.Value)
+            {
+                seClaimMessageID = OpusGlobal.Instance().DentalWebService.GetSeClaimMessageIdByClaimID(drw["ClaimID"].ToString());
+                if (seClaimMessageID < 1)
+                {
+                    OPUS.UI.General.UserMessage.ShowWarning("Ersättningsbegäran kan inte hittas!");
+                    return;
+                }
+            }
+            else
+            {
+                seClaimMessageID = int.Parse(drw["SEClaimMessageID"].ToString());
+            }
+
+            if (drw["ActorID"] == System.DBNull.Value)
+            {
+                patientActorID = OpusGlobal.Instance().MainWebService.GetActorIDBySSN(Functions.NotDBNullString(drw["PatientIdentity"]));
+                if (patientActorID < 1)
+                {
+                    OPUS.UI.General.UserMessage.ShowWarning("Patient kunde inte hittas");
+                    return;
+                }
+            }
+            else
+            {
+                patientActorID = int.Parse(drw["ActorID"].ToString());
+            }
+
+            PatientHandler patientHandler = new PatientHandler(patientActorID);
+
+            UISeTVR2008 tvr2006 = new UISeTVR2008();
+            tvr2006.OpenTVR2008(seClaimMessageID, patientHandler, FKClaimMode.V1);
+
+        }
+
+        private void mnuOpenTVR_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.OpenTVR();
+            }
+            catch (Exception error)
+            {
+                HandleError(error);
+            }
+        }
+
         private void InitializeComponent()
         {
             this.components = new System.ComponentModel.Container();
@@ -1775,6 +1836,7 @@ namespace OPUS.UI.Dental
             this.mnuOpenTVR.Name = "mnuOpenTVR";
             this.mnuOpenTVR.Size = new System.Drawing.Size(190, 22);
             this.mnuOpenTVR.Text = "Visa ersättningsbegäran";
+            this.mnuOpenTVR.Click += new System.EventHandler(this.mnuOpenTVR_Click);
             // 
             // mnuCorrect1
             // 

@@ -1,7 +1,6 @@
 // Members of frmSeFKPatientActor moved unchanged out of frmSeFKPatientActor.cs: checkPatient_Click calls
 // DentalWebService.TandenCheckPatient_V5 in the short form (waits in 009's OPUS.WebService.Waits.cs: 022's V5 check
-// is not written yet); OpenTVR (and its menu handler) opens the claim through UISeTVR2008.OpenTVR2008 (waits with
-// frmTVR2008) in FKClaimMode.View/ViewCorrected (stand nowhere). Left out of the build.
+// is not written yet). Left out of the build. (OpenTVR and its menu handler are back in frmSeFKPatientActor.cs: frmTVR2008 builds.)
 #region
 
 using System;
@@ -172,50 +171,12 @@ namespace OPUS.UI.Dental
             }
         }
 
-        private void OpenTVR()
-        {
-            // Both values come from the row that owns the current cell, not from the selection, so
-            // right-clicking without first clicking a cell opens the claim of whichever row still
-            // holds the current cell. The hidden SeClaimMessageID and PreAssessmentClaimStatus
-            // columns exist only to feed this lookup.
-            int seClaimMessageID = (int)gridExtendedInfo["SeClaimMessageID", gridExtendedInfo.CurrentCell.OwningRow.Index].Value;
-            int preAssessmentStatus = Functions.NotDBNullInt(gridExtendedInfo["PreAssessmentClaimStatus", gridExtendedInfo.CurrentCell.OwningRow.Index].Value);
-
-            OPUS.Global.PatientHandler pat = (OpusPatient)OPUS.Global.OpusGlobal.Instance().ActiveCustomerHandler;
-
-            // A pre-assessment status of 0 opens the claim read-only as sent. Any other value
-            // opens the corrected view.
-            if (preAssessmentStatus == 0)
-            {
-                _uiSeTVR2008.OpenTVR2008(seClaimMessageID, pat, OPUS.Main.FKClaimMode.View);
-            }
-            else
-            {
-                _uiSeTVR2008.OpenTVR2008(seClaimMessageID, pat, OPUS.Main.FKClaimMode.ViewCorrected);
-            }
-        }
-
-        private void mnuOpenTVR_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenTVR();
-            }
-            catch (Exception ex)
-            {
-                this.HandleError(ex);
-            }
-
-        }
-
         // Designer statements that wire the handlers above, moved unchanged out of InitializeComponent;
         // each goes back to its place as its handler joins.
         private void WaitingHandlers_frmSeFKPatientActor_cs()
         {
             // frmSeFKPatientActor.cs line 2122
             this.cmdCheckPatient.Click += new System.EventHandler(this.checkPatient_Click);
-            // frmSeFKPatientActor.cs line 2176
-            this.mnuOpenTVR.Click += new System.EventHandler(this.mnuOpenTVR_Click);
         }
     }
 }

@@ -1183,6 +1183,42 @@ namespace OPUS.UI.Dental
             base.Dispose(disposing);
         }
 
+        private void OpenTVR()
+        {
+            // Both values come from the row that owns the current cell, not from the selection, so
+            // right-clicking without first clicking a cell opens the claim of whichever row still
+            // holds the current cell. The hidden SeClaimMessageID and PreAssessmentClaimStatus
+            // columns exist only to feed this lookup.
+            int seClaimMessageID = (int)gridExtendedInfo["SeClaimMessageID", gridExtendedInfo.CurrentCell.OwningRow.Index].Value;
+            int preAssessmentStatus = Functions.NotDBNullInt(gridExtendedInfo["PreAssessmentClaimStatus", gridExtendedInfo.CurrentCell.OwningRow.Index].Value);
+
+            OPUS.Global.PatientHandler pat = (OpusPatient)OPUS.Global.OpusGlobal.Instance().ActiveCustomerHandler;
+
+            // A pre-assessment status of 0 opens the claim read-only as sent. Any other value
+            // opens the corrected view.
+            if (preAssessmentStatus == 0)
+            {
+                _uiSeTVR2008.OpenTVR2008(seClaimMessageID, pat, OPUS.Main.FKClaimMode.View);
+            }
+            else
+            {
+                _uiSeTVR2008.OpenTVR2008(seClaimMessageID, pat, OPUS.Main.FKClaimMode.ViewCorrected);
+            }
+        }
+
+        private void mnuOpenTVR_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenTVR();
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+
+        }
+
         private void InitializeComponent()
         {
             this.components = new System.ComponentModel.Container();
@@ -1990,6 +2026,7 @@ namespace OPUS.UI.Dental
             this.mnuOpenTVR.Name = "mnuOpenTVR";
             this.mnuOpenTVR.Size = new System.Drawing.Size(199, 22);
             this.mnuOpenTVR.Text = "Visa ersättningsbegäran";
+            this.mnuOpenTVR.Click += new System.EventHandler(this.mnuOpenTVR_Click);
             // 
             // rbtAll
             // 

@@ -32,7 +32,12 @@ namespace OPUS.Main
         DA = 15,
         CentralAssessment = 16,
         Reminder = 17,
-        PreAssessment = 18
+        PreAssessment = 18,
+        // new: the modes the openers of a stored claim pass (018 frmSeFKPatientActor: View, ViewCorrected for a
+        // claim with a pre-assessment status; frmPaymentSpecification: V1); frmTVR2008 keeps its default layout for them
+        View = 19,
+        ViewCorrected = 20,
+        V1 = 21
     }
 
     /// <summary>
