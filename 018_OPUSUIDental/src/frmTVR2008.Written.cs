@@ -8,7 +8,6 @@ using System.Collections.Generic;
 using System.Data;
 using System.Windows.Forms;
 using OPUS.BusinessLogic.Enums;
-using OPUS.BusinessLogic.Extensions;
 using OPUS.BusinessLogic.Migrated.OPUS.Data.Dental;
 using OPUS.Global;
 using OPUS.Main;
@@ -100,9 +99,11 @@ namespace OPUS.UI.Dental
             SetButtonsAndText();
         }
 
+        /// <summary>The claim's attachments may be changed from the clinic that owns the claim (or a claim not yet saved).</summary>
         private Permission getPermissionForActiveBusiness()
         {
-            return _opusGlb.ActiveBusiness.ActorID == _claim.FirstClaimRow.NotDBNull<int>("Business_ID") ? Permission.Modify : Permission.Read;
+            return !_claim.HasClaim || _claim.ClinicID <= 0 || _claim.ClinicID.ToString() == _opusGlb.ActiveBusiness.ClinicNo
+                ? Permission.Modify : Permission.Read;
         }
 
         private void SetRegularValidateSubmitGUI()
