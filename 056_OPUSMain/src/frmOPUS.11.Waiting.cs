@@ -357,12 +357,6 @@ namespace OPUS.Main
             return this.OpenNatRegSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch);
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenEmployeeArchive' and no accessible extension method 'OpenEmployeeArchive' accepting a first argument of type 'frmOPUS' could be found
-        private void OpusGlobal_OpenEmployeeArchive(object sender, KeyEventArgs e)
-        {
-            this.OpenEmployeeArchive();
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'OpenArchiveList' and no accessible extension method 'OpenArchiveList' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_OpenArchiveList(object sender, EventArgs e)
         {
@@ -594,35 +588,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification' and no accessible extension method 'OpenSEPaymentSpecification' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
-        private void OpusGlobal_OpenSEPaymentSpecification(object sender,
-            OPUS.General.EventWithIntegerEventArgs e)
-        {
-            try
-            {
-                this.OpenSEPaymentSpecification(e.IntegerArgument1, e.IntegerArgument2, e.IntegerArgument3);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSEPaymentSpecification' and no accessible extension method 'OpenSEPaymentSpecification' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
-        private void OpusGlobal_OpenSEPaymentSpecificationByGUID(object sender,
-            OPUS.General.EventWithGUIDEventArgs e)
-        {
-
-            try
-            {
-                this.OpenSEPaymentSpecification(e.GUIDArgument1);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'CheckOpenWindow' and no accessible extension method 'CheckOpenWindow' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         /// <summary>
         /// Check if window exists and wants to prevent opening of windows 
@@ -664,19 +629,6 @@ namespace OPUS.Main
         {
             SetCustomerStatus();
         }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenFKPatient' and no accessible extension method 'OpenFKPatient' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
-        private void OpusGlobal_OpenSEFKPatient(object sender, OPUS.Global.OpusFormEventArgs e)
-        {
-            try
-            {
-                this.OpenFKPatient(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }        
 
         // waits for: 'frmOPUS' does not contain a definition for 'CheckNecessaryFKParameters' and no accessible extension method 'CheckNecessaryFKParameters' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_CheckNecessaryFKParameters(object sender, System.EventArgs e)

@@ -553,5 +553,49 @@ namespace OPUS.Main
                 this.HandleError(err);
             }
         }
+
+        private void OpusGlobal_OpenSEPaymentSpecification(object sender,
+            OPUS.General.EventWithIntegerEventArgs e)
+        {
+            try
+            {
+                this.OpenSEPaymentSpecification(e.IntegerArgument1, e.IntegerArgument2, e.IntegerArgument3);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
+
+        private void OpusGlobal_OpenSEPaymentSpecificationByGUID(object sender,
+            OPUS.General.EventWithGUIDEventArgs e)
+        {
+
+            try
+            {
+                this.OpenSEPaymentSpecification(e.GUIDArgument1);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
+
+        private void OpusGlobal_OpenSEFKPatient(object sender, OPUS.Global.OpusFormEventArgs e)
+        {
+            try
+            {
+                this.OpenFKPatient(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }        
+
+        private void OpusGlobal_OpenEmployeeArchive(object sender, KeyEventArgs e)
+        {
+            this.OpenEmployeeArchive();
+        }
     }
 }

@@ -475,6 +475,7 @@ namespace OPUS.Main
             this.mnuSelectEmployee.ShortcutKeys = System.Windows.Forms.Keys.F3;
             this.mnuSelectEmployee.Size = new System.Drawing.Size(216, 22);
             this.mnuSelectEmployee.Text = "Select user";
+            this.mnuSelectEmployee.Click += new System.EventHandler(this.mnuSelectEmployee_Click);
             // mnuUpdate
             this.mnuUpdate.Name = "mnuUpdate";
             this.mnuUpdate.ShortcutKeys = System.Windows.Forms.Keys.F5;

@@ -448,6 +448,7 @@ namespace OPUS.Main
             this.mnuTextRecord.ShortcutKeys = Keys.U | Keys.Control;
             this.mnuTextRecord.Size = new System.Drawing.Size(218, 22);
             this.mnuTextRecord.Text = "Text Record";
+            this.mnuTextRecord.Click += new System.EventHandler(this.mnuTextRecord_Click);
             //
             // mnuPatientLockDentalRecord
             //
@@ -650,6 +651,7 @@ namespace OPUS.Main
             mnuTannlegevakt.Size = new System.Drawing.Size(238, 22);
             mnuTannlegevakt.Text = "Tannlegevakt";
             mnuTannlegevakt.Visible = false;
+            mnuTannlegevakt.Click += new System.EventHandler(mnuTannlegevakt_Click);
             // 
             // mnuActivityEventLog
             //
@@ -1058,6 +1060,7 @@ namespace OPUS.Main
             this.mnuSocialSecurityClaimRate.Size = new Size(239, 22);
             this.mnuSocialSecurityClaimRate.Text = "Social Security Claim Rates";
             this.mnuSocialSecurityClaimRate.Visible = false;
+            this.mnuSocialSecurityClaimRate.Click += new System.EventHandler(mnuSocialSecurityClaimRate_Click);
             //
             // mnuDentalRecordSettings
             //

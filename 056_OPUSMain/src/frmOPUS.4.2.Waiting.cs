@@ -58,12 +58,6 @@ namespace OPUS.Main
             OpenPatientNotepad();
         }
 
-        // waits for: The name 'OpenCustomerFreeTextRecord' does not exist in the current context
-        private void mnuTextRecord_Click(object sender, EventArgs e)
-        {
-            OpenCustomerFreeTextRecord();
-        }
-
         // waits for: The type or namespace name 'NavEgenandelHandler' could not be found
         /// <summary>
         /// Checks the active patient's co-payment status. The button is disabled while the request
@@ -235,23 +229,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenCustomerNoRange' does not exist in the current context
-        private void mnuArchiveSetup_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenCustomerNoRange();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
-
-
-
-
         // waits for: The name 'Logout' does not exist in the current context
         /// <summary>
         /// IsOpusClosing guards against running the save and logout sequence twice. It is set
@@ -396,12 +373,6 @@ namespace OPUS.Main
             OpenChildDentalCare();
         }
 
-        // waits for: The name 'OpenSetupAllClaimRates' does not exist in the current context
-        private void mnuSocialSecurityClaimRate_Click(object sender, EventArgs e)
-        {
-            OpenSetupAllClaimRates();
-        }
-
         // waits for: The name 'OpenToolsImportPatPopulationRegister' does not exist in the current context
         private void mnuPopulationRegister_Click(object sender, EventArgs e)
         {
@@ -468,32 +439,6 @@ namespace OPUS.Main
             OpenWatchList(eWatchList.PlannedTreatment);
         }
 
-        // waits for: The name 'OpenSFMNotification' does not exist in the current context
-        /// <summary>
-        /// Returns false only when unresolved tasks exist and the user answers Yes to handling them
-        /// now. In that case the notification form is opened. Answering No lets the application
-        /// close anyway.
-        /// </summary>
-        private bool OkToCloseEPrescription()
-        {
-            bool hasUnresolvedTasks = false;
-            // The refresh may already report unresolved tasks through the ref flag. The full task
-            // check runs only when it did not, to avoid a second lookup.
-            _objGlobal.SFMRefreshRegistrations(_sfmController, this, ref hasUnresolvedTasks, true);
-            if (!hasUnresolvedTasks)
-            {
-                hasUnresolvedTasks = _objGlobal.SFMCheckAllTasks(_sfmController);
-            }
-
-            if (hasUnresolvedTasks && UserMessage.ShowQuestion(OPUS.Main.Properties.Resources.frmOpus_SFMQuestionPatientsHaveUnresolvedTasks) == DialogResult.Yes)
-            {
-                OpenSFMNotification();
-                return false;
-            }
-
-            return true;
-        }
-
         // waits for: The name 'OpenFKRecord' does not exist in the current context
         private void mnuFKRecord_Click(object sender, EventArgs e)
         {
@@ -520,22 +465,5 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenFKPatient' and no accessible extension method 'OpenFKPatient' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
-        private void cmdFKPatientInfo_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                // Only a patient actor can be opened here. Other active actor types are ignored
-                // without a message.
-                if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
-                {
-                    this.OpenFKPatient(this, new OpusFormEventArgs(true, _objGlobal.ActiveCustomer.ActorID));
-                }
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
     }
 }

@@ -795,6 +795,70 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
+
+        private void mnuSocialSecurityClaimRate_Click(object sender, EventArgs e)
+        {
+            OpenSetupAllClaimRates();
+        }
+
+        /// <summary>
+        /// Returns false only when unresolved tasks exist and the user answers Yes to handling them
+        /// now. In that case the notification form is opened. Answering No lets the application
+        /// close anyway.
+        /// </summary>
+        private bool OkToCloseEPrescription()
+        {
+            bool hasUnresolvedTasks = false;
+            // The refresh may already report unresolved tasks through the ref flag. The full task
+            // check runs only when it did not, to avoid a second lookup.
+            _objGlobal.SFMRefreshRegistrations(_sfmController, this, ref hasUnresolvedTasks, true);
+            if (!hasUnresolvedTasks)
+            {
+                hasUnresolvedTasks = _objGlobal.SFMCheckAllTasks(_sfmController);
+            }
+
+            if (hasUnresolvedTasks && UserMessage.ShowQuestion(OPUS.Main.Properties.Resources.frmOpus_SFMQuestionPatientsHaveUnresolvedTasks) == DialogResult.Yes)
+            {
+                OpenSFMNotification();
+                return false;
+            }
+
+            return true;
+        }
+
+        private void cmdFKPatientInfo_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                // Only a patient actor can be opened here. Other active actor types are ignored
+                // without a message.
+                if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
+                {
+                    this.OpenFKPatient(this, new OpusFormEventArgs(true, _objGlobal.ActiveCustomer.ActorID));
+                }
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuTextRecord_Click(object sender, EventArgs e)
+        {
+            OpenCustomerFreeTextRecord();
+        }
+
+        private void mnuArchiveSetup_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenCustomerNoRange();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 
 }

@@ -791,10 +791,5 @@ namespace OPUS.Main
             OpenAlveniaPatientStatus();
         }
 
-        // waits for: The name 'OpenPreDefDentalContract' does not exist in the current context
-        private void mnuPreDefDentalContract_Click(object sender, EventArgs e)
-        {
-            OpenPreDefDentalContract(sender, e);
-        }
     }
 }

@@ -348,5 +348,10 @@ namespace OPUS.Main
             }
 
         }
+
+        private void mnuPreDefDentalContract_Click(object sender, EventArgs e)
+        {
+            OpenPreDefDentalContract(sender, e);
+        }
     }
 }

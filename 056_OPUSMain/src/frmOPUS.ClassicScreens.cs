@@ -3,12 +3,14 @@
 // OpenInvoicePayment, which the Accounting menu's mnuInvoicePayment handlers (frmOPUS.4.2.cs) and the Elderix
 // functions of the other versions' timers (frmOPUS.9.cs, frmOPUSMain.Waiting.cs) call with the Elderix function,
 // the V8 ids and the Elderix parameter: it opens the payment window through 007's Service.GetPaymentForm, handing
-// it the pay terminal of the active business (none when no terminal is set up for it). OpenPatientStatistics and
+// it the pay terminal of the active business (none when no terminal is set up for it): the main window's
+// PayTerminalController (022) is made on first use and InitAllPayTerminals connects the terminals of this computer's businesses. OpenPatientStatistics and
 // OpenPatientLoyalty, which the Reports menu's handlers (frmOPUS.4.2.cs) call with false and the Elderix functions
 // with true, open 007's patient statistics form through Service.GetPatientStatisticsForm/GetPatientLoyaltyForm.
 using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
+using OPUS.BusinessLogic.Controllers;
 using OPUS.BusinessLogic.Entities;
 
 namespace OPUS.Main
@@ -25,7 +27,13 @@ namespace OPUS.Main
             try
             {
                 this.Refresh();
-                PayTerminal payTerminal = _payTerminalController != null ? _payTerminalController.CurrentPayTerminal : null;
+                if (_payTerminalController == null)
+                {
+                    PayTerminalController payTerminalController = new PayTerminalController();
+                    payTerminalController.InitAllPayTerminals(ClassicServiceObject);
+                    _payTerminalController = payTerminalController;
+                }
+                PayTerminal payTerminal = _payTerminalController.CurrentPayTerminal;
                 Form newForm = ClassicServiceObject.GetPaymentForm(ref payTerminal, elderixFunction, v8Ids, elderixParameter);
                 if (newForm != null)
                 {

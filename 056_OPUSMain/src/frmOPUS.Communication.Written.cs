@@ -3,8 +3,8 @@
 // booking and scheduler, 032's sent-SMS list: OpusGlobal.OpenSMSWindow), shows frmSMS for the messages (with the booking
 // when there is one) and returns its result; OpenSMSSentList/OpenSMSRecievedList (the SMS list menu, frmOpus.5.2.cs) and
 // OpenEmailHistory (the e-mail list menu, and the Elderix function "EmailHistory" with true) open the lists inside the
-// main window. mnuSendSMS1_Click (Patient menu) and mnuSendSMS2_Click (Tools menu) are joined from the renamed copy
-// RALLAVIK/Main/frmRALLAVIK.cs (its patient actor type is OPUS's ActorType.Patient). CloseOpenWindows, which the FM
+// main window. The Send SMS handlers mnuSendSMS1_Click (Patient menu) and mnuSendSMS2_Click (Tools menu) call
+// SendPatientSMS/SendGeneralSMS (they stand in frmOpus.5.2.cs). CloseOpenWindows, which the FM
 // notifications button calls first, closes the windows open in the main window as the Window menu's item does.
 using System;
 using System.Collections;
@@ -62,36 +62,6 @@ namespace OPUS.Main
         private void CloseOpenWindows()
         {
             mnuCloseOpenWindows_Click(this, EventArgs.Empty);
-        }
-
-        private void mnuSendSMS1_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                // Refresh forces an immediate repaint of the main window before the check and the
-                // modal dialog start.
-                Refresh();
-                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
-                {
-                    SendPatientSMS(true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-        private void mnuSendSMS2_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                Refresh();
-                SendGeneralSMS(true); //True; check if sms service is online when opening..
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
         }
     }
 }

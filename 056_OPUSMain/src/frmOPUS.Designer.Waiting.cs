@@ -13,8 +13,6 @@ namespace OPUS.Main
             this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // line 473
             this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 479
-            this.mnuSelectEmployee.Click += new System.EventHandler(this.mnuSelectEmployee_Click);
             // line 497
             this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
             // line 509
@@ -220,8 +218,6 @@ namespace OPUS.Main
             this.mnuHealthDeclaration2.Click += new System.EventHandler(this.mnuHealthDeclaration2_Click);
             // line 497
             this.mnuDeletedPeriodonticsCharts.Click += new System.EventHandler(this.mnuDeletedPeriodonticsCharts_Click);
-            // line 505
-            this.mnuTextRecord.Click += new System.EventHandler(this.mnuTextRecord_Click);
             // line 512
             this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
             // line 529
@@ -314,8 +310,6 @@ namespace OPUS.Main
             this.mnuBookingCategory.Click += new System.EventHandler(mnuBookingCategory_Click);
             // line 1147
             this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
-            // line 1162
-            this.mnuSocialSecurityClaimRate.Click += new System.EventHandler(mnuSocialSecurityClaimRate_Click);
             // line 1170
             this.mnuDentalRecordSettings.Click += new System.EventHandler(mnuDentalRecordSettings_Click);
             // line 1177
@@ -400,12 +394,8 @@ namespace OPUS.Main
             _objGlobal.DelOpenCertificate = OpusGlobal_OpenCertificate;
             // line 49 (after the lines above were moved)
             _objGlobal.DelOpenCertificateList = OpusGlobal_OpenCertificateList;
-            // line 48 (after the lines above were moved)
-            _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
             // line 47 (after the lines above were moved)
             _objGlobal.DelOpenSeTVR2008Conditions = OpusGlobal_OpenSeTVR2008Conditions;
-            // line 105 (after the lines above were moved)
-            this.mnuPreDefDentalContract.Click += new EventHandler(this.mnuPreDefDentalContract_Click);
         }
 
     }

@@ -47,27 +47,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetCfgTrRefForm' and no accessible extension method 'GetCfgTrRefForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuSetupAllClaimRates</c> control.
-        /// </summary>
-        private void OpenSetupAllClaimRates()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetCfgTrRefForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'Service' does not contain a definition for 'OpenAuditAdminDB' and no accessible extension method 'OpenAuditAdminDB' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuSetupAllAuditing</c>
@@ -711,22 +690,6 @@ namespace OPUS.Main
             }
         }//End Method
 
-        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenPreDefDentalContract' and no accessible extension method 'OpenPreDefDentalContract' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Handles the Click-event for the UI: Pre-defined - Subscriptions.
-        /// </summary>
-        private void OpenPreDefDentalContract(object sender, System.EventArgs e)
-        {
-            try
-            {
-                new UISeTVR2008().OpenPreDefDentalContract();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }//End Method
-
         // waits for: 'UISeTVR2008' does not contain a definition for 'OpenCertificate' and no accessible extension method 'OpenCertificate' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Cost Analysis/Certificate.
@@ -882,85 +845,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frmPaymentSpecification' could not be found
-        /// <summary>
-        /// Handles the Click-event for the UI: Payment Specification.
-        /// </summary>
-        private void OpenSEPaymentSpecification(int SeFKResponseMessageID, int fkActorID, int faktID)
-        {
-            try
-            {
-                this.Refresh();
-
-                frmPaymentSpecification frmPaySpec = (frmPaymentSpecification)this.GetOpenedForm(typeof(frmPaymentSpecification));
-                // Only one payment specification may be open. A new one is created only when none
-                // exists.
-                if (frmPaySpec == null)
-                {
-                    frmPaySpec = new frmPaymentSpecification(SeFKResponseMessageID,fkActorID,faktID);
-                    this.OpenForm(frmPaySpec, true);
-                }
-                else
-                {
-                    // The open specification is reused when reload accepts the new message ID
-                    // (returns Yes). Otherwise the user is told to close it first. The form is
-                    // brought forward in both cases.
-                    if (frmPaySpec.reload(SeFKResponseMessageID) == DialogResult.Yes)
-                    {
-                        frmPaySpec.BringToFront();
-                    }
-                    else
-                    {
-                        // The message reads, in English: a payment specification is already open
-                        // and must be closed before a new one can be opened.
-                        UserMessage.ShowInformation("Det finns redan en öppen betalspecifikation!\nDu måste stänga denna innan du kan öppna en ny.");
-                        frmPaySpec.BringToFront();
-                    }
-                    
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'frmPaymentSpecification' could not be found
-        private void OpenSEPaymentSpecification(Guid requestID)
-        {
-            try
-            {
-                this.Refresh();
-
-                frmPaymentSpecification frmPaySpec = (frmPaymentSpecification)this.GetOpenedForm(typeof(frmPaymentSpecification));
-                if (frmPaySpec == null)
-                {
-                    // When opened by request ID, fkActorID and faktID are passed as -1.
-                    frmPaySpec = new frmPaymentSpecification(requestID, -1, -1);
-                    this.OpenForm(frmPaySpec, true);
-                }
-                else
-                {
-                    // Same single-instance rule as the overload that takes a message ID. Here the
-                    // refusal is shown as a warning, not as information.
-                    if (frmPaySpec.reload(requestID) == DialogResult.Yes)
-                    {
-                        frmPaySpec.BringToFront();
-                    }
-                    else
-                    {
-                        UserMessage.ShowWarning("Det finns redan en öppen betalspecifikation!\nDu måste stänga denna innan du kan öppna en ny.");
-                        frmPaySpec.BringToFront();
-                    }
-
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'OpusWindowType' does not contain a definition for 'Tvr2008'
         /// <summary>
         /// Handles the Click-event for the UI: Check if window of TVR or Subscription is open.. 
@@ -994,24 +878,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenFKPatientActor' and no accessible extension method 'OpenFKPatientActor' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Handles the Click-event for the UI: Open Patient.
-        /// </summary>
-        private void OpenFKPatient(object sender, OpusFormEventArgs e)
-        {
-            try
-            {
-                // The sender must be a Form. Any other sender throws on the cast, and the error
-                // goes to HandleError.
-                new UISeTVR2008().OpenFKPatientActor((Form)sender,e.PatientID);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frm_StatusAjour' could not be found
         /// <summary>
         /// Opens the ALVENIA Patient status.
@@ -1039,30 +905,6 @@ namespace OPUS.Main
             }
 
         }
-
-        // waits for: 'Service' does not contain a definition for 'GetPrintoutLabelsForm' and no accessible extension method 'GetPrintoutLabelsForm' accepting a first argument of type 'Service' could be found
-        private void OpenPrintoutLabels()
-        {
-            try
-            {
-                this.Refresh();
-		        // The labels form opens only when a patient is selected.
-		        if(_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
-		        {
-                    Form newForm = ClassicServiceObject.GetPrintoutLabelsForm();
-                     if (newForm != null)
-                    {
-                        this.OpenForm(newForm, false, false, true);
-                    }
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-
 
         // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase' and no accessible extension method 'DeleteDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         /// <summary>

@@ -418,6 +418,156 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuSetupAllClaimRates</c> control.
+        /// </summary>
+        private void OpenSetupAllClaimRates()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetCfgTrRefForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the UI: Pre-defined - Subscriptions.
+        /// </summary>
+        private void OpenPreDefDentalContract(object sender, System.EventArgs e)
+        {
+            try
+            {
+                new UISeTVR2008().OpenPreDefDentalContract();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }//End Method
+
+        /// <summary>
+        /// Handles the Click-event for the UI: Payment Specification.
+        /// </summary>
+        private void OpenSEPaymentSpecification(int SeFKResponseMessageID, int fkActorID, int faktID)
+        {
+            try
+            {
+                this.Refresh();
+
+                frmPaymentSpecification frmPaySpec = (frmPaymentSpecification)this.GetOpenedForm(typeof(frmPaymentSpecification));
+                // Only one payment specification may be open. A new one is created only when none
+                // exists.
+                if (frmPaySpec == null)
+                {
+                    frmPaySpec = new frmPaymentSpecification(SeFKResponseMessageID,fkActorID,faktID);
+                    this.OpenForm(frmPaySpec, true);
+                }
+                else
+                {
+                    // The open specification is reused when reload accepts the new message ID
+                    // (returns Yes). Otherwise the user is told to close it first. The form is
+                    // brought forward in both cases.
+                    if (frmPaySpec.reload(SeFKResponseMessageID) == DialogResult.Yes)
+                    {
+                        frmPaySpec.BringToFront();
+                    }
+                    else
+                    {
+                        // The message reads, in English: a payment specification is already open
+                        // and must be closed before a new one can be opened.
+                        UserMessage.ShowInformation("Det finns redan en öppen betalspecifikation!\nDu måste stänga denna innan du kan öppna en ny.");
+                        frmPaySpec.BringToFront();
+                    }
+                    
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenSEPaymentSpecification(Guid requestID)
+        {
+            try
+            {
+                this.Refresh();
+
+                frmPaymentSpecification frmPaySpec = (frmPaymentSpecification)this.GetOpenedForm(typeof(frmPaymentSpecification));
+                if (frmPaySpec == null)
+                {
+                    // When opened by request ID, fkActorID and faktID are passed as -1.
+                    frmPaySpec = new frmPaymentSpecification(requestID, -1, -1);
+                    this.OpenForm(frmPaySpec, true);
+                }
+                else
+                {
+                    // Same single-instance rule as the overload that takes a message ID. Here the
+                    // refusal is shown as a warning, not as information.
+                    if (frmPaySpec.reload(requestID) == DialogResult.Yes)
+                    {
+                        frmPaySpec.BringToFront();
+                    }
+                    else
+                    {
+                        UserMessage.ShowWarning("Det finns redan en öppen betalspecifikation!\nDu måste stänga denna innan du kan öppna en ny.");
+                        frmPaySpec.BringToFront();
+                    }
+
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the UI: Open Patient.
+        /// </summary>
+        private void OpenFKPatient(object sender, OpusFormEventArgs e)
+        {
+            try
+            {
+                // The sender must be a Form. Any other sender throws on the cast, and the error
+                // goes to HandleError.
+                new UISeTVR2008().OpenFKPatientActor((Form)sender,e.PatientID);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenPrintoutLabels()
+        {
+            try
+            {
+                this.Refresh();
+		        // The labels form opens only when a patient is selected.
+		        if(_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
+		        {
+                    Form newForm = ClassicServiceObject.GetPrintoutLabelsForm();
+                     if (newForm != null)
+                    {
+                        this.OpenForm(newForm, false, false, true);
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
     #endregion frmOPUS
 }

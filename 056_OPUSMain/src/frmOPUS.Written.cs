@@ -54,6 +54,9 @@ namespace OPUS.Main
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
             _objGlobal.DelOpenSendSMS = OpusGlobal_OpenSMS;
+            _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
+            _objGlobal.DelOpenSePaymentSpecificationByID = OpusGlobal_OpenSEPaymentSpecification;
+            _objGlobal.DelOpenSePaymentSpecificationByGUID = OpusGlobal_OpenSEPaymentSpecificationByGUID;
             _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
@@ -114,14 +117,17 @@ namespace OPUS.Main
             SetUp(this.mnuActiveProvInfo, "mnuActiveProvInfo", "Provider info");
             SetUp(this.mnuDentalRecordSetup, "mnuDentalRecordSetup", "Dental record");
             SetUp(this.mnuPreDefDentalContract, "mnuPreDefDentalContract", "Predefined dental contracts");
+            this.mnuPreDefDentalContract.Click += new EventHandler(this.mnuPreDefDentalContract_Click);
             SetUp(this.mnuPrescriptionListsOwn, "mnuPrescriptionListsOwn", "Prescription lists");
             SetUp(this.mnuPrintoutTextsPerBusiness, "mnuPrintoutTextsPerBusiness", "Printout texts");
+            this.mnuPrintoutTextsPerBusiness.Click += new EventHandler(this.mnuPrintoutTextsPerBusiness_Click);
             SetUp(this.mnuSMSInfo, "mnuSMSInfo", "SMS information");
             this.mnuSMSInfo.Click += new EventHandler(this.mnuSMSInfo_Click);
             SetUp(this.mnuSMSSetting, "mnuSMSSetting", "SMS settings");
             SetUp(this.mnuSMSMultipleAppointments, "mnuSMSMultipleAppointments", "SMS for multiple appointments");
             SetUp(this.mnuPaymentTerms, "mnuPaymentTerms", "Payment terms");
             SetUp(this.mnuArchiveSetup, "mnuArchiveSetup", "Archive");
+            this.mnuArchiveSetup.Click += new EventHandler(this.mnuArchiveSetup_Click);
             SetUp(this.mnuStatus2, "mnuStatus2", "Status");
             SetUp(this.mnuEmployeePassword, "mnuEmployeePassword", "Password");
             this.mnuEmployeePassword.Click += new EventHandler(this.mnuEmployeePassword_Click);
@@ -137,6 +143,7 @@ namespace OPUS.Main
             this.mnuSignatureDevice, this.mnuPrinterSetup, this.mnuChangeLanguage, this.mnuGradientGUI });
             SetUp(this.menuThisWorkstation, "menuThisWorkstation", "Options - This workstation");
             SetUp(this.mnuGeneral, "mnuGeneral", "General");
+            this.mnuGeneral.Click += new EventHandler(this.mnuGeneral_Click);
             SetUp(this.mnuOptAppointmentBook, "mnuOptAppointmentBook", "Appointment book");
             SetUp(this.mnuDigtalImgSoftw, "mnuDigtalImgSoftw", "Digital imaging software");
             SetUp(this.mnuAccountingSoftw, "mnuAccountingSoftw", "Accounting software");
@@ -184,6 +191,7 @@ namespace OPUS.Main
             SetUp(this.mnuAlveniaStatusSearch, "mnuAlveniaStatusSearch", "Status search");
             SetUp(this.mnuAlveniaPatientStatus, "mnuAlveniaPatientStatus", "Patient status");
             SetUp(this.mnuAlveniaTreatmentGroups, "mnuAlveniaTreatmentGroups", "Treatment groups");
+            this.mnuAlveniaTreatmentGroups.Click += new EventHandler(this.mnuAlveniaTreatmentGroupsToolStripMenuItem_Click);
             SetUp(this.mnuAlveniaNewEmployee, "mnuAlveniaNewEmployee", "New provider");
             this.mnuAlveniaNewEmployee.Click += new EventHandler(this.mnuAlveniaNewEmployeeToolStripMenuItem_Click);
 

@@ -21,20 +21,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: The name 'OpenEmployeeArchive' does not exist in the current context
-        private void mnuSelectEmployee_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenEmployeeArchive();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-
         // waits for: The name 'OpenSMSSetting' does not exist in the current context
         private void mnuSMSSetting_Click(System.Object sender, System.EventArgs e)
         {
@@ -68,12 +54,6 @@ namespace OPUS.Main
                 HandleError(ex);
             }
 
-        }
-
-        // waits for: The name 'OpenSetupWorkstationGeneral' does not exist in the current context
-        private void mnuGeneral_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSetupWorkstationGeneral();
         }
 
         // waits for: The type or namespace name 'OpusFormTag' could not be found
@@ -550,39 +530,6 @@ namespace OPUS.Main
         private void mnuPredefinedBookings_Click(object sender, EventArgs e)
         {
             OpenPredefinedBookings();
-        }
-
-        // waits for: The name 'SendPatientSMS' does not exist in the current context
-        private void mnuSendSMS1_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-            	// Repaint the main window first so the menu area is not left undrawn behind the
-            	// dialog that follows.
-            	Refresh();
-                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
-                {
-                    SendPatientSMS(true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The name 'SendGeneralSMS' does not exist in the current context
-        private void mnuSendSMS2_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-            	Refresh();
-                SendGeneralSMS(true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
         }
 
         // waits for: The name 'PrintPersonalData' does not exist in the current context

@@ -696,5 +696,53 @@ namespace OPUS.Main
             OpenSmsInformation();
         }
 
+
+        private void mnuSendSMS1_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+            	// Repaint the main window first so the menu area is not left undrawn behind the
+            	// dialog that follows.
+            	Refresh();
+                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
+                {
+                    SendPatientSMS(true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuSendSMS2_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+            	Refresh();
+                SendGeneralSMS(true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuSelectEmployee_Click(System.Object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenEmployeeArchive();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuGeneral_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupWorkstationGeneral();
+        }
     }
 }
