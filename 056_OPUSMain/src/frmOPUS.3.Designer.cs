@@ -841,6 +841,7 @@ namespace OPUS.Main
             this.mnuAnnouncement.Size = new Size(214, 22);
             this.mnuAnnouncement.Text = "Announcement";
             this.mnuAnnouncement.Visible = false;
+            this.mnuAnnouncement.Click += new System.EventHandler(mnuAnnouncement_Click);
             //
             // menuImport
             //

@@ -276,8 +276,6 @@ namespace OPUS.Main
             this.mnuDigitalImaging.Click += new System.EventHandler(mnuDigitalImaging_Click);
             // line 918
             this.mnuDentiGroup2.Click += new System.EventHandler(mnuDentiGroup2_Click);
-            // line 926
-            this.mnuAnnouncement.Click += new System.EventHandler(mnuAnnouncement_Click);
             // line 940
             this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
             // line 949

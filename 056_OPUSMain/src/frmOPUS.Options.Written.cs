@@ -7,9 +7,12 @@
 // does. OpenEmployeeArchive (File > Select employee, mnuSelectEmployee_Click in frmOpus.5.2.cs, and
 // OpusGlobal_OpenEmployeeArchive) shows 032's employee list frmEmployeeArchive, whose Select makes the chosen provider the
 // active one and closes it with OK; OpenCustomerNoRange (Options - Active provider > Archive, mnuArchiveSetup_Click in
-// frmOPUS.4.2.cs) shows 032's customer-number range dialog frmCustomerNoRange of the active provider.
+// frmOPUS.4.2.cs) shows 032's customer-number range dialog frmCustomerNoRange of the active provider. OpenAnnouncement
+// (Tools > Announcement, mnuAnnouncement_Click in frmOpus.5.2.cs, with the start mode Manual; the form of OpusGlobal's
+// announcement delegate) opens 007's announcement window through Service.OpenAnnouncement with that start mode.
 using System;
 using System.Windows.Forms;
+using OPUS.Global;
 using OPUS.UI.Main;
 
 namespace OPUS.Main
@@ -56,6 +59,23 @@ namespace OPUS.Main
             {
                 this.Refresh();
                 Form newForm = ClassicServiceObject.GetDentalRecordStatForm(isStartedFromElderix);
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenAnnouncement(object sender, OpusAnnouncementEventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.OpenAnnouncement(e.StartMode);
                 if (newForm != null)
                 {
                     this.OpenForm(newForm, false, false, true);

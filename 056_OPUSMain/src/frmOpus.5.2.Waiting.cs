@@ -350,13 +350,6 @@ namespace OPUS.Main
 
         }
 
-        // waits for: The name 'AnnouncementType' does not exist in the current context
-        private void mnuAnnouncement_Click(object sender, EventArgs e)
-        {
-            OpenAnnouncement(sender, new OpusAnnouncementEventArgs(AnnouncementType.Manual));
-        }
-
-
         // waits for: 'modPrintOuts' does not contain a definition for 'PrintPatientInfo'
         /// <summary>
         /// Prints each section in turn. An exception in any step stops the remaining printouts and

@@ -6,6 +6,7 @@ using System.Globalization;
 using System.Threading;
 using System.Windows.Forms;
 using OPUS.BusinessLogic;
+using OPUS.BusinessLogic.Entities;
 using OPUS.BusinessLogic.Enums;
 using OPUS.Data.Main;
 using OPUS.Global;
@@ -743,6 +744,11 @@ namespace OPUS.Main
         private void mnuGeneral_Click(System.Object sender, System.EventArgs e)
         {
             OpenSetupWorkstationGeneral();
+        }
+
+        private void mnuAnnouncement_Click(object sender, EventArgs e)
+        {
+            OpenAnnouncement(sender, new OpusAnnouncementEventArgs(AnnouncementType.Manual));
         }
     }
 }

@@ -573,6 +573,12 @@ namespace OPUS.Global
             _startMode = startMode;
         }
 
+        // The announcement menu of 056's main window passes the kind of announcement (022 AnnouncementType) as its start mode.
+        public OpusAnnouncementEventArgs(OPUS.BusinessLogic.Entities.AnnouncementType startMode)
+            : this((int)startMode)
+        {
+        }
+
         #region Properties
         public int StartMode
         {
