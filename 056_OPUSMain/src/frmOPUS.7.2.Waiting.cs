@@ -276,7 +276,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'frmSynchronousStatusInfo' does not exist in the current context
+        // waits for: 'frmSynchronousStatusInfo' does not contain a definition for 'State'
         /// <summary>
         /// Disables the form and shows a status window, so it must run on the UI thread.
         /// </summary>
