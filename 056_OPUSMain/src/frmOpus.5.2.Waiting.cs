@@ -21,20 +21,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: The name 'OpenEmployeeArchive' does not exist in the current context
-        private void mnuSelectEmployee_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenEmployeeArchive();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-
         // waits for: The name 'OpenSMSSetting' does not exist in the current context
         private void mnuSMSSetting_Click(System.Object sender, System.EventArgs e)
         {
@@ -68,12 +54,6 @@ namespace OPUS.Main
                 HandleError(ex);
             }
 
-        }
-
-        // waits for: The name 'OpenSetupWorkstationGeneral' does not exist in the current context
-        private void mnuGeneral_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSetupWorkstationGeneral();
         }
 
         // waits for: The type or namespace name 'OpusFormTag' could not be found
@@ -370,13 +350,6 @@ namespace OPUS.Main
 
         }
 
-        // waits for: The name 'AnnouncementType' does not exist in the current context
-        private void mnuAnnouncement_Click(object sender, EventArgs e)
-        {
-            OpenAnnouncement(sender, new OpusAnnouncementEventArgs(AnnouncementType.Manual));
-        }
-
-
         // waits for: 'modPrintOuts' does not contain a definition for 'PrintPatientInfo'
         /// <summary>
         /// Prints each section in turn. An exception in any step stops the remaining printouts and
@@ -550,39 +523,6 @@ namespace OPUS.Main
         private void mnuPredefinedBookings_Click(object sender, EventArgs e)
         {
             OpenPredefinedBookings();
-        }
-
-        // waits for: The name 'SendPatientSMS' does not exist in the current context
-        private void mnuSendSMS1_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-            	// Repaint the main window first so the menu area is not left undrawn behind the
-            	// dialog that follows.
-            	Refresh();
-                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
-                {
-                    SendPatientSMS(true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The name 'SendGeneralSMS' does not exist in the current context
-        private void mnuSendSMS2_Click(System.Object sender, System.EventArgs e)
-        {
-            try
-            {
-            	Refresh();
-                SendGeneralSMS(true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
         }
 
         // waits for: The name 'PrintPersonalData' does not exist in the current context
