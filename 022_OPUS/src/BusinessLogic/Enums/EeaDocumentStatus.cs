@@ -7,6 +7,9 @@ namespace OPUS.BusinessLogic.Enums
         MissingFields = 2,
         Expired = 3,
         Closed = 4,
-        Incomplete = 5
+        Incomplete = 5,
+        // new: the statuses 032's frmForeignSocialSecurity shows as waiting (EeaRules.GetStatus gives neither yet)
+        Checking = 6,
+        Pending = 7
     }
 }

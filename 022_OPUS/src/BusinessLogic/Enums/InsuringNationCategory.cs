@@ -7,6 +7,9 @@ namespace OPUS.BusinessLogic.Enums
         NordicConvention = 2,
         Eea = 3,
         SeparateAgreement = 4,
-        ScandinavianAgreement = 5
+        ScandinavianAgreement = 5,
+        // new: the categories 032's frmForeignSocialSecurity colours its badge by (no code set entry carries them yet)
+        EuropeanCountry = 6,
+        Switzerland = 7
     }
 }
