@@ -207,7 +207,9 @@ namespace OPUS.UI.General
         // Standard profile (7000) that every other report uses.
         Report = Standard,
 		// 055's frmScheduler prints the appointment card under this name.
-		AppointmentCard = AppmtCard
+		AppointmentCard = AppmtCard,
+		// 032's ExaminationFormObject prints the dental examination with it; its twin in 049 prints the same report as Report.
+		DentalExamination = Report
 	}
 
 	/// <summary>
