@@ -2,7 +2,7 @@
 // extension form of 022's Functions.NotDBNullString/NotDBNullInt (those stay plain methods: VB callers use them unqualified).
 using OPUS.General;
 
-namespace OPUS.UI.Main.Communication
+namespace OPUS.UI.Main
 {
     internal static class DBNullExtensions
     {
