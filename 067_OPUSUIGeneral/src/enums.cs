@@ -213,7 +213,9 @@ namespace OPUS.UI.General
 		// 055's appointment statistics prints its grid with the plain report profile (Standard), chosen without asking.
 		Automatic = Standard,
 		// 007's frmSnomedToothHealthStatus prints its statistics grid as a plain report with it: the Standard profile.
-		BasisUtskrift = Standard
+		BasisUtskrift = Standard,
+		// 032's ExaminationFormObject prints the dental examination with it; its twin in 049 prints the same report as Report.
+		DentalExamination = Report
 	}
 
 	/// <summary>
