@@ -679,4 +679,46 @@ Partial Module Norsk
             SettNoRef26 = Split(str, ",")(0)
         End If
     End Function
+    ' SettNoRef (the general rule, for IS2007/IS2008 and an unset insurance system) stood nowhere: written from its caller
+    ' (frmJrLinje.SettNoPriser, with the same arguments as SettNoRef09) over the older refund types OpusNRefType, with
+    ' SettNoRef09's steps: each type is paid as the 09 set pays the type of that name; Tak2Kirurgi and PerioRehab go with
+    ' Tak2Perio (as 023's cls_HELFO groups them), Infeksjonsforebyggende with IB; the types without a rule there pay nothing.
+    Public Function SettNoRef(ByVal RefType As OpusNRefType, ByVal Hon As Double, ByVal OffHon As Double,
+    ByVal OffRef As Double, Optional ByVal Prosent As OpusNRefusion = OpusNRefusion.Ref0,
+    Optional ByVal PasProsent As Integer = 0) As Double
+        Dim RefUtbetalt As Double
+        Dim Pst As Double
+        Dim str As String
+        If Hon > 0 Then
+            If OffRef > Hon Then
+                RefUtbetalt = Hon / OffRef
+                OffHon = Hon
+            ElseIf OffHon > Hon Then
+                RefUtbetalt = 1
+                OffHon = Hon
+            Else
+                RefUtbetalt = 1
+            End If
+
+            Pst = SettRefProsent(Prosent)
+
+            Select Case RefType
+                Case OpusNRefType.Tak2, OpusNRefType.Orto
+                    SettNoRef = OffRef * RefUtbetalt
+                Case OpusNRefType.Tak2Perio, OpusNRefType.Tak2Kirurgi, OpusNRefType.PerioRehab, OpusNRefType.PerioRehabImplantat
+                    SettNoRef = OffHon * Pst / 100
+                Case OpusNRefType.sMT, OpusNRefType.Kreft, OpusNRefType.Infeksjonsforebyggende, OpusNRefType.YrkesSkade,
+                OpusNRefType.Krigspensjon, OpusNRefType.Implantat
+                    SettNoRef = OffHon * Pst / 100
+                Case Else
+                    SettNoRef = 0
+            End Select
+        End If
+
+        str = SettNoRef
+        If InStr(str, ",", vbTextCompare) > 0 Then
+            SettNoRef = Split(str, ",")(0)
+        End If
+    End Function
+
 End Module

@@ -84,6 +84,34 @@ Partial Public Class frmJrLinje
     End Sub
 
 
+    Private Sub SettNoNavPriser()
+
+        Dim dBelL As Double
+        ' A lone "-" is checked before IsNumeric because it is not numeric. Without this check,
+        ' starting a negative amount would reset the field to 0 on the first keystroke.
+        If Len(tBel.Text) = 1 And (tBel.Text = "-") Then
+            dBelL = 0
+            SettNoPriser(dBelL, 0)
+        ElseIf IsNumeric(tBel.Text) Then
+
+            dBelL = CDbl(tBel.Text)
+            SettNoPriser(dBelL, (BStr(lblRefTakstVerdi.Text)))
+
+        ElseIf tBel.Text <> "" Then
+            ' Text that is not a number is replaced by 0 and selected, so the next keystroke
+            ' overwrites it.
+            tBel.Text = 0
+            dBelL = CDbl(tBel.Text)
+            SettNoPriser(dBelL, BStr(lblRefTakstVerdi.Text))
+            tBel.Focus()
+            tBel.SelectAll()
+        Else
+            dBelL = 0
+            SettNoPriser(dBelL, 0)
+        End If
+
+    End Sub
+
     Private Sub cboPrescrDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         ' A non-numeric amount leaves the prices as they are.

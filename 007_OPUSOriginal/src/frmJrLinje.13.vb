@@ -27,6 +27,48 @@ Partial Public Class frmJrLinje
     Inherits frmBase
 
 #Region "CheckFieldsBasedOnInsuranceSystem"
+    Private Sub CheckInsurance()
+        ' Nothing happens until the form has finished loading.
+        If bLoaded = True Then
+            Select Case InsuranceSystem
+                Case Norsk.OpusNInsuranceSystem.IS2015, Norsk.OpusNInsuranceSystem.IS2016, Norsk.OpusNInsuranceSystem.IS2017, Norsk.OpusNInsuranceSystem.IS2018
+                    If lblRefTakstVerdi.Text <> "" Then
+                        HentNoTrRef2015(lblRefTakstVerdi.Text)
+                        ' The reference lookup uses the full code. Only afterwards are these codes
+                        ' cut to their first three characters, before the value goes to
+                        ' TakstVerdiL and the prices are set.
+                        If DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50130" Or DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50120" Or DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50115" Or DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50110" Then
+                            lblRefTakstVerdi.Text = Mid(DataKonv.IkkeNull(lblRefTakstVerdi.Text), 1, 3)
+                        End If
+                        TakstVerdiL.Text = lblRefTakstVerdi.Text
+                        SettNoRefusjonPriser()
+                        SettNoNavPriser()
+                    End If
+                Case Norsk.OpusNInsuranceSystem.IS2019, Norsk.OpusNInsuranceSystem.IS2020, Norsk.OpusNInsuranceSystem.IS2021
+                    If lblRefTakstVerdi.Text <> "" Then
+                        HentNoTrRef2019(lblRefTakstVerdi.Text)
+                        ' From 2019 only 50130 is shortened.
+                        If DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50130" Then
+                            lblRefTakstVerdi.Text = Mid(DataKonv.IkkeNull(lblRefTakstVerdi.Text), 1, 3)
+                        End If
+                        TakstVerdiL.Text = lblRefTakstVerdi.Text
+                        SettNoRefusjonPriser()
+                        SettNoNavPriser()
+                    End If
+                Case Norsk.OpusNInsuranceSystem.IS2022, Norsk.OpusNInsuranceSystem.IS2023, Norsk.OpusNInsuranceSystem.IS2024, Norsk.OpusNInsuranceSystem.IS2025, Norsk.OpusNInsuranceSystem.IS2026
+                    If lblRefTakstVerdi.Text <> "" Then
+                        HentNoTrRef2022(lblRefTakstVerdi.Text)
+                        If DataKonv.IkkeNull(lblRefTakstVerdi.Text) = "50130" Then
+                            lblRefTakstVerdi.Text = Mid(DataKonv.IkkeNull(lblRefTakstVerdi.Text), 1, 3)
+                        End If
+                        TakstVerdiL.Text = lblRefTakstVerdi.Text
+                        SettNoRefusjonPriser()
+                        SettNoNavPriser()
+                    End If
+            End Select
+        End If
+    End Sub
+
     Private Sub CheckKombinasjon()
         ' Clears the rule hint and restores the grid to its normal height of 209.
         Call ToolTip1.SetToolTip(Me.lblRefTakstVerdi, "")
