@@ -186,6 +186,46 @@ Partial Public Class frmJrLinje
 			End If
 		End If
 	End Sub
+
+	Private Sub txtMin_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMin.SelectedIndexChanged
+		Try
+			Call SettDeb()
+		Catch exp As System.Exception
+			Call VisErr(Me, exp, "frmJrLinje.txtMin_SelectedIndexChanged")
+		End Try
+	End Sub
+
+	Private Sub SettDeb()
+		Try
+			Select Case OpusLang
+				Case Språkkod.Svenska
+					If cboTimeDeb.SelectedIndex > -1 And IsNumeric(txtMin.Text) Then
+						' The fee is minutes / 60 × the hourly rate held in the item data,
+						' rounded to whole units. Example: 45 min at 800 gives 600.
+						tBel.Text = VB6.Format((CInt(txtMin.Text) / 60) * VB6.GetItemData(cboTimeDeb, cboTimeDeb.SelectedIndex), "####0") 
+					Else
+						tBel.Text = ""
+					End If
+				Case Else
+					If lstHon.SelectedIndex > -1 And IsNumeric(txtMin.Text) Then
+						tBel.Text = VB6.Format((CInt(txtMin.Text) / 60) * VB6.GetItemData(lstHon, lstHon.SelectedIndex), "####0") 'Används ej
+					Else
+						tBel.Text = ""
+					End If
+					' For Norwegian, a tariff value of 81 also triggers a full price
+					' recalculation.
+					If OpusLang = Språkkod.Norsk Then
+						If IsNumeric(TakstVerdiL.Text) Then
+							If CDbl(TakstVerdiL.Text) = 81 Then
+								SettPriser()
+							End If
+						End If
+					End If
+			End Select
+		Catch exp As System.Exception
+			Call VisErr(Me, exp, "frmJrLinje.SettDeb")
+		End Try
+	End Sub
 	
 	
 	

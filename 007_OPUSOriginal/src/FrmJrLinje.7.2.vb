@@ -15,6 +15,14 @@ Partial Class frmJrLinje
     End Sub
 
 
+    Private Sub lstHon_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstHon.SelectedIndexChanged
+        Try
+            SettDeb()
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "frmJrLinje.lstHon_SelectedIndexChanged")
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Runs only when chkCreateTVR2008 is checked. Yes creates a one-sided correction (tvrType -1),
     ''' No a two-sided one (tvrType -2), and Cancel does nothing and keeps the form open.

@@ -22,6 +22,88 @@ Partial Public Class frmJrLinje
 
 
 
+	Private Sub SetDebit()
+		Try
+
+			optPriceType0.Visible = True
+			If UpgradeSupport.OpusLang = UsedLanguage.Norwegian And _insuranceSystem <> 200807 Then
+				' Takst 81 forces price type 0 and hides the other price types.
+				If Val(Me.TakstVerdiL.Text) = 81 Then
+					optPriceType0.Visible = True
+					optPriceType0.Checked = True
+					ShowPriceOptions(False)
+				Else
+					ShowPriceOptions(True)
+				End If
+			ElseIf UpgradeSupport.OpusLang = UsedLanguage.Norwegian Then
+			ShowPriceOptions(True)
+			End If
+
+		Catch ex As Exception
+			VisErr(Me, ex, "frmJrLinje.SetDebit")
+		End Try
+
+	End Sub
+
+	Private Sub ShowInvoiced()
+
+		Try
+			If GrpCode = 24100 And UpgradeSupport.OpusLang = UsedLanguage.Norwegian And Not optPriceType0.Checked Then
+				chkFakturerad.Visible = True
+				' The TVR2008 checkbox appears only if Control is held while this runs.
+				If System.Windows.Forms.Control.ModifierKeys = System.Windows.Forms.Keys.Control Then
+					Me.chkCreateTVR2008.Visible = True
+				End If
+			Else
+				' Hidden checkboxes are also unchecked so they carry no value into the saved line.
+				Me.chkFakturerad.CheckState = System.Windows.Forms.CheckState.Unchecked
+				Me.chkFakturerad.Visible = False
+				Me.chkCreateTVR2008.CheckState = System.Windows.Forms.CheckState.Unchecked
+				Me.chkCreateTVR2008.Visible = False
+			End If
+		Catch ex As Exception
+			VisErr(Me, ex, "frmJrLinje.ShowInvoiced")
+		End Try
+
+
+	End Sub
+
+	Private Sub ShowSpecialist()
+		Try
+
+			Select Case UpgradeSupport.OpusLang
+				Case UsedLanguage.SwedishFinland
+
+					DebiteringsFrame.Visible = False
+					If _rowSelected = True Then
+						If txtIncuranceCode.Visible = True Then
+							If OPUS.[Global].OpusGlobal.Instance().App.UsesInsuranceSystem = True Then
+
+								' A specialist rate preselects the first debit entry. A hygienist
+								' with a refund above zero gets the second. Otherwise the frame
+								' stays hidden.
+								If IsSpecialistRate(UpgradeSupport.pubWID, UCase(DataKonv.IkkeNull(_selectedRow("InsuranceCode")))) = True Then
+									DebiteringsFrame.Visible = True
+									FillcboFiDebitering(cboDebitering)
+									cboDebitering.SelectedIndex = 0
+								Else
+									If (DataKonv.IkkeNullTall(_selectedRow("HygRefund")) > 0 And OPUS.[Global].OpusGlobal.Instance().ActiveEmployee.EmployeeType = EmployeeType.Hygienist) = True Then
+										DebiteringsFrame.Visible = True
+										FillcboFiDebitering(cboDebitering)
+										cboDebitering.SelectedIndex = 1
+									End If
+								End If
+							End If
+						End If
+					End If
+			End Select
+
+		Catch ex As Exception
+			VisErr(Me, ex, "frmJrLinje.ShowSpecialist")
+		End Try
+
+	End Sub
+
 	Private Sub ShowPriceOptions(ByRef bVisible As Boolean)
 		Try
 
@@ -124,6 +206,16 @@ Partial Public Class frmJrLinje
 
 
 
+	Private Sub chkTilleggSpesialistIs_CheckedChanged(sender As Object, e As EventArgs)
+		If bFormLoaded = False Then Exit Sub
+		SettPriser()
+	End Sub
+
+	Private Sub cboRefIs_SelectedIndexChanged(sender As Object, e As EventArgs)
+		If bFormLoaded = False Then Exit Sub
+		SettPriser()
+	End Sub
+
 	Private Sub txtTandTeknik_Enter(sender As Object, e As EventArgs)
 		Try
 			If txtTandTeknik.Text <> "" Then
@@ -135,6 +227,30 @@ Partial Public Class frmJrLinje
 		End Try
 	End Sub
 
+
+    Private Sub txtTandTeknik_TextChanged(sender As Object, e As EventArgs)
+
+	    If UpgradeSupport.OpusLang <> UsedLanguage.Swedish Then Exit Sub
+
+        ' Amount and teknik is decided by the txtTandTeknik and is removed from tBel
+        ' in opt-events below
+			If IsNumeric(Trim(txtTandTeknik.Text)) And IsNumeric(Trim(tBel.Text)) Then
+				' m_dTekniker holds the technician amount already included in tBel, and the old
+				' amount is swapped for the new one. For example, tBel 1000 holding 200 becomes
+				' 1100 when 300 is entered.
+				If m_dTekniker < BNum(txtTandTeknik.Text) Then
+					tBel.Text = CStr(BNum(tBel.Text) - m_dTekniker + BNum(txtTandTeknik.Text))
+				Else
+					tBel.Text = CStr(BNum(tBel.Text) - m_dTekniker + BNum(txtTandTeknik.Text))
+				End If
+                m_dTekniker = BNum(txtTandTeknik.Text)
+            Else
+				' Text that is not a number takes the old technician amount back out of tBel and
+				' resets it to zero.
+				tBel.Text = CStr(BNum(tBel.Text) - m_dTekniker)
+				m_dTekniker = 0
+			End If
+	End Sub
 
 	Private Sub grdTTekst_InitializeLayout(sender As Object, e As InitializeLayoutEventArgs)
 		Dim Layout As UltraGridLayout = e.Layout

@@ -43,6 +43,151 @@ Partial Public Class frmJrLinje
 
 
 
+    Private Sub Translate()
+        ' An error in one assignment skips only that statement, so the remaining texts are still
+        ' set.
+        On Error Resume Next
+        Me.Text = LoadResString(3141)
+        Me.frameText.Text = LoadResString(3188)
+        Me.grdTTekst.DisplayLayout.AddNewBox.Prompt = LoadResString("strAddNewPrompt")
+        Me.framePreDef.Text = LoadResString(5111)
+
+        Me.chkAb.Text = LoadResString(3142)
+        Me.chkPar9.Text = LoadResString(3144)
+        Me.chkTVR99.Text = LoadResString(3145)
+        Me.chk99.Text = LoadResString(3146)
+        Me.chkBarn.Text = LoadResString(3147)
+        Me.chkFK100.Text = LoadResString(3148)
+        Me.chkPasient100.Text = LoadResString(3149)
+        Me.chkGaranti.Text = LoadResString(3150)
+
+        Me.frameEndo.Text = LoadResString(3160)
+        Me.Prognose(1).Text = LoadResString(3161)
+        Me.Prognose(0).Text = LoadResString(3162)
+        Me.lLengde.Text = LoadResString(3163)
+        Me.lReamer.Text = LoadResString(3164)
+
+        Me.Label1.Text = LoadResString(3165)
+
+        Me.frame.Text = LoadResString(3166)
+
+        Me.TilleggChk.Text = LoadResString(3167)
+        Me.pbTimetakster.Text = LoadResString(3168)
+        Me.pbForhåndslagre.Text = LoadResString(3169)
+        Me.pbVisForhåndslagring.Text = LoadResString(3170)
+        Me.pbRegbilde.Text = LoadResString(3171)
+        Me.OKPB.Text = LoadResString(3)
+        Me.AvbrytPB.Text = LoadResString(2)
+
+        Me.HonFrame.Text = LoadResString(3172)
+        Me.chkFakturerad.Text = LoadResString(3173)
+        Me.optPriceType1.Text = LoadResString(3174)
+        Me.optPriceType2.Text = LoadResString(3175)
+        Me.optPriceType3.Text = LoadResString(3176)
+        Me.optPriceType4.Text = LoadResString(3177)
+        Me.optPriceType0.Text = LoadResString(3178)
+        Me.lblMoms.Text = LoadResString(3179)
+        Me.lblTandTeknik.Text = LoadResString(3180)
+        Me.lblDiscount.Text = "Rabatt"
+        Me.lblTreatmentDate.Text = LoadResString("ResText_TreatmentDate")
+
+        Me.lTimetakst.Text = LoadResString(3181)
+        Me.lMin.Text = LoadResString(3182)
+        Me.lbl2.Text = LoadResString(3183)
+
+        Me.frameTerapi.Text = LoadResString(3184)
+        Me.Label3.Text = LoadResString(3185)
+        Me.lTn.Text = LoadResString(3186)
+        Me.lTakst.Text = LoadResString(3187)
+
+        ' This uses the same text as chkPasient100.
+        Me.chkDKPat100.Text = LoadResString(3149)
+
+        Me.fraDKdanmark.Text = LoadResString(7002)
+        Me.fraDKFordeling.Text = LoadResString(7001)
+
+        ' Only these labels depend on the language. Sweden leaves lblPat as it is, and Case Else
+        ' also covers any language value not listed.
+        Select Case OpusLang
+            Case DK
+                Me.lblDKdanmark.Text = "Ref.hon"
+                Me.lblDKSFU.Text = "Ref.andel"
+                Me.lblPat.Text = "Pas.andel"
+            Case SE
+                Me.lblDKdanmark.Text = LoadResString(1755)
+                Me.lblDKSFU.Text = LoadResString(1756)
+                Me.DebiteringsFrame.Text = LoadResString(3151)
+            Case FI
+                Me.lblDKSFU.Text = "Kela"
+                Me.DebiteringsFrame.Text = LoadResString(3239)
+                frameExaminationInterval.Text = ProjectResources.frm_JRLinje_ExaminationInterval
+                optExaminationInterval1Year.Text = ProjectResources.frm_JRLinje_ExaminationInterval1Year
+                optExaminationInterval2Years.Text = ProjectResources.frm_JRLinje_ExaminationInterval2Years
+                btnSv3Connect.Text = ProjectResources.frmJournal_connectToSv3TreatmentFi
+                txtSv3Connection.Text = ""
+            Case IS_Renamed  'Iceland
+                Me.lblDKdanmark.Text = "Verð TR"
+                Me.lblDKSFU.Text = "E.gr. TR"
+                Me.lblPat.Text = "Hluti sjúkl."
+            Case Else
+                Me.DebiteringsFrame.Text = LoadResString(3151)
+                Me.lblDKdanmark.Text = LoadResString(7002)
+                Me.lblDKSFU.Text = LoadResString(7003)
+                Me.lblPat.Text = "Pt avg"
+        End Select
+        Me.optDKdanmark(0).Text = LoadResString(7004)
+        Me.optDKdanmark(1).Text = LoadResString(7005)
+        Me.optDKdanmark(2).Text = LoadResString(7006)
+        Me.optDKdanmark(3).Text = LoadResString(7007)
+
+        Me.optDKSS(1).Text = LoadResString(7008)
+        Me.optDKSS(2).Text = LoadResString(7009)
+        Me.optDKSS(3).Text = LoadResString(7010)
+        Me.optDKSS(4).Text = LoadResString(7011)
+
+        optFiKela(0).Text = LoadResString(8024)
+        optFiKela(1).Text = LoadResString(8022)
+        optFiKela(2).Text = LoadResString(8021)
+        optFiKela(3).Text = LoadResString(8023)
+
+        chkFiSpecDisease.Text = LoadResString(609)
+        fraFiKela.Text = LoadResString(3238)
+        Me.chkAmountOnlyOnce.Text = LoadResString(4130)
+        Me.lblJaw.Text = LoadResString(4128)
+        Me.fraPrescrDate.Text = LoadResString(3240)
+        Me.fraOpeningHours.Text = LoadResString(3241)
+        Me.chk(3).Text = "Registrer beh.tidspunkt"
+
+        lblInternalCode.Text = LoadResString(9470)
+        lblPriceCode.Text = LoadResString(9471)
+        lblInsuranceCode.Text = LoadResString(9472)
+
+        lblTreatmentlist.Text = GetString("ResText_TreatmentList", "Treatment list", False)
+        lblPricelist.Text = GetString("ResText_PriceList", "Pricelist", False)
+        lblInsurancelist.Text = GetString("ResText_Insurancelist", "Insurancelist", False)
+
+        lblSFNo.Text = ProjectResources.IssuingDoctorSfNumber
+        btnGetDentist.Text = ProjectResources.RetrieveDentist
+        btnGetSpecialist.Text = ProjectResources.RetrieveSpecialist
+
+        ' The options show single letters, and the tooltips below give the full names.
+        optTVR2008.Text = "N"
+        optTVR2008Patient.Text = "P"
+        optTVR2008Child.Text = "B"
+        optTVR2008Subscription.Text = "A"
+        optTVR2008Compensation67.Text = "S"
+        ToolTip1.SetToolTip(optTVR2008, "Normal")
+        ToolTip1.SetToolTip(optTVR2008Patient, LoadResString(3149))
+        ToolTip1.SetToolTip(optTVR2008Child, LoadResString(3147))
+        ToolTip1.SetToolTip(optTVR2008Subscription, "Abonnemang")
+        ToolTip1.SetToolTip(optTVR2008Compensation67, ProjectResources.NYJRREG_IncreasedCompensation67)
+        cmdAddFile.Text = OPUS.BusinessLogic.Properties.Resources.FileControllerContextMenuAttachFiles
+        chkJournalFinished.Text = LoadResString("JournalFinished")
+        rbDiseaseYes.Text = ProjectResources.str616
+        rbDiseaseNo.Text = ProjectResources.str617
+        lblExaminationPurpose.Text = ProjectResources.ExaminationPurpose
+    End Sub
+
     Private Sub DKMakeVisible(ByRef bYesNo As Boolean)
         '********************************************************
         'Purpose:   Sets labels and fields invisible or visible dependent
@@ -71,6 +216,57 @@ Partial Public Class frmJrLinje
     End Sub
 
 
+    Private Sub ClearFields()
+        '********************************************************
+        'Purpose:   Clears input fields
+        'In:
+        'Out:       Input fields
+        'Used in:   frmJrlinje.grtTTekst_DblClick, RadgrTTekst_Click
+        '********************************************************
+        Try
+            ' ShowDebit reads this flag for Finland, so after clearing, the prescription date
+            ' frame stays hidden.
+            _rowSelected = False
+            tTekst.Text = ""
+            txtUtskTekst.Text = ""
+            lblPriceType1.Tag = Nothing
+            lblPriceType1.Text = ""
+            lblPriceType2.Text = ""
+            lblPriceType3.Text = ""
+            lblPriceType4.Text = ""
+            txtPriceCode.Text = ""
+            txtPriceCode.Tag = Nothing
+            txtIncuranceCode.Text = ""
+            txtInternalCode.Text = ""
+            tBel.Text = ""
+
+            Select Case OpusLang
+                Case DK
+                    txtDKdanmark.Text = ""
+                    txtDKSFU.Text = ""
+                    txtPat.Text = ""
+                    cboDekning.SelectedIndex = 0
+                Case SE
+                    txtDKdanmark.Text = ""
+                    txtDKSFU.Text = ""
+                ' Only this branch clears txtMin and makes the price types visible again. Finland
+                ' and other values clear no language-specific fields.
+                Case 2
+                    txtDKdanmark.Text = ""
+                    txtDKSFU.Text = ""
+                    txtMin.Text = ""
+                    txtPat.Text = ""
+                    DKMakeVisible(True)
+                Case IS_Renamed  'Iceland
+                    txtDKdanmark.Text = ""
+                    txtDKSFU.Text = ""
+                    txtPat.Text = ""
+            End Select
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "frmJrLinje.ClearFields")
+        End Try
+    End Sub
+
     Private Sub ShowMVA(ByRef bShow As Boolean)
         '********************************************************
         'Purpose:   Show VAT
@@ -89,6 +285,38 @@ Partial Public Class frmJrLinje
         End Try
     End Sub
 
+
+    Private Sub ShowToothTechnique()
+        '********************************************************
+        'Purpose:   Shows or hides toothtechnique field
+        '           and will shows or hides amount
+        'In:        Greupcode
+        'Out:
+        'Used in:   frmJrlinje.optPriceType_Click, LoadData,RadgrTTekst_Click
+        '********************************************************
+        Try
+            ' The count field is set up first, then the tooth technique fields.
+            ShowNoOf()
+            Select Case OpusLang
+                Case DK, SE, IS_Renamed  'Iceland
+                    ' Groups 25500 and 27500 leave the current visibility unchanged. The hourly
+                    ' price type below hides the fields for every group.
+                    Select Case GrpCode
+                        Case 25500
+                        Case 27500
+                        Case Else
+                            Me.lblTandTeknik.Visible = True
+                            Me.txtTandTeknik.Visible = True
+                    End Select
+                    If optPriceType0.Checked = True Then
+                        Me.lblTandTeknik.Visible = False
+                        txtTandTeknik.Visible = False
+                    End If
+            End Select
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "frmJrLinje.ShowToothTechnique")
+        End Try
+    End Sub
 
     Private Sub ShowNoOf()
         '********************************************************
@@ -132,6 +360,146 @@ Partial Public Class frmJrLinje
             End If
         Catch ex As Exception
             ErrMod.VisErr(Me, ex, "frmJrLinje.ShowNoOf")
+        End Try
+    End Sub
+
+    Private Sub ShowDebit()
+        '********************************************************
+        'Purpose:   Shows or hides Debit options
+        'In:        Greupcode, cboAntall
+        'Out:
+        'Used in:   LoadData, cboAntall_Click,RadgrTTekst_Click
+        '********************************************************
+        Try
+            ' Both frames are hidden first, so each call starts from a hidden state.
+            fraPrescrDate.Visible = False ' visible for radiology only
+            DebiteringsFrame.Visible = False ' visible for Sweden only
+            Select Case OpusLang
+                Case SE
+                    ' Group 12700 gets neither the frame nor the debit list. For 29500 and 24600
+                    ' the list is filled, but the frame stays hidden.
+                    If GrpCode <> 12700 Then
+                        Select Case GrpCode
+                            Case 29500, 24600
+                            Case Else
+                                DebiteringsFrame.Visible = True
+                        End Select
+                        Svensk.FillcboSVDebitering(cboDebitering, 1)
+                        cboDebitering.SelectedIndex = 0
+                    End If
+                Case FI
+                    ' The prescription date is shown only for a selected row whose visible
+                    ' insurance code, in upper case, is an X-ray lab code.
+                    If _rowSelected Then
+                        If txtIncuranceCode.Visible Then
+                            If IsXrayLabb(UCase(DataKonv.IkkeNull(_selectedRow("InsuranceCode")))) Then
+                                fraPrescrDate.Visible = True
+                            End If
+                        End If
+                    End If
+            End Select
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "frmJrLinje.ShowDebit")
+        End Try
+    End Sub
+
+    Private Sub CalcAmount()
+        '********************************************************
+        'Purpose:   Calculates Totalamount
+        'In:
+        'Out:
+        'Used in:   SetDKPrices, optDKdanmark_Click, FillRateCode, optPriceType_Click,
+        '           cboAntall_Click, txtDKdanmark_LostFocus, txtDKSFU_LostFocus,
+        '           txtPat_LostFocus
+        '********************************************************
+        Try
+            Dim R As Double
+            If Not bCalculating Then
+                bCalculating = True
+                Select Case OpusLang
+                    Case SE
+                    ' Only language value 2 totals the patient and insurance shares. For example,
+                    ' 100 + 300 gives 400.
+                    Case 2
+                        tBel.Text = ""
+
+                        If IsNumeric(txtPat.Text) Then
+                            R = CDbl(txtPat.Text)
+                        ElseIf txtPat.Text = "" Then
+                            R = 0
+                        End If
+
+                        If IsNumeric(txtDKSFU.Text) Then
+                            R = R + CDbl(txtDKSFU.Text)
+                        ElseIf txtDKSFU.Text = "" Then
+                            R = R
+                        End If
+                        ' A zero or negative total leaves the amount field blank.
+                        If R > 0 Then
+                            tBel.Text = R
+                        End If
+
+                    Case DK
+                    Case FI
+                    Case IS_Renamed  'Iceland
+                End Select
+                bCalculating = False
+            End If
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "frmJrLinje.CalcAmount")
+        End Try
+    End Sub
+
+    Private Sub txtPat_TextChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles txtPat.TextChanged
+        '********************************************************
+        'Purpose:   Recalculates the total amount from the patient and insurance shares
+        '********************************************************
+        Try
+            Dim R As Double
+            Select Case OpusLang
+                Case SE
+                Case FI
+                Case DK
+                Case IS_Renamed  'Iceland
+                ' Only language value 2 recalculates. The other listed languages do nothing.
+                Case 2
+                    ' bCalculating blocks a nested run while this one is writing fields.
+                    ' CalcAmount uses the same flag.
+                    If Not bCalculating Then
+                        bCalculating = True
+                        tBel.Text = ""
+                        ' Text that is neither numeric nor blank leaves R at 0. For example, "150"
+                        ' plus an insurance share of "250" shows 400.
+                        If IsNumeric(Trim(txtPat.Text)) Then
+                            R = CDbl(txtPat.Text)
+                        ElseIf Trim(txtPat.Text) = "" Then
+                            R = 0
+                        End If
+
+                        If IsNumeric(txtDKSFU.Text) Then
+                            R = R + CDbl(txtDKSFU.Text)
+                        ElseIf txtDKSFU.Text = "" Then
+                            R = R
+                        End If
+
+                        ' A zero total is shown only when the patient field is literally "0".
+                        ' Otherwise it stays blank.
+                        If R <> 0 Then
+                            tBel.Text = R
+                        ElseIf Trim(txtPat.Text) = "0" Then
+                            tBel.Text = "0"
+                        End If
+
+                        ' Prices are reset only when a treatment row is current and no save is
+                        ' running.
+                        If Not IsNothing(dgvTreatments.CurrentRow) AndAlso Not bSaveMode Then
+                            SettDkPriser()
+                        End If
+                        bCalculating = False
+                    End If
+            End Select
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "frmJrLinje.txtPat_TextChanged")
         End Try
     End Sub
 

@@ -11,6 +11,27 @@ Partial Public Class frmJrLinje
 
 
     ''' <summary>
+    ''' Resets the Finnish-only fields to the defaults SettAvListe uses for a rate that is not X-ray
+    ''' or lab, and prices with an amount of 0.
+    ''' </summary>
+    Private Sub HideOptionalElements()
+        Select Case OpusLang
+            Case SupportedLanguages.fi_FI
+                jrHandleInsurance = HandleMeasure.Normal
+                hasSv3Connection = False
+                grpSfNumber.Visible = False
+                grpExaminationPurpose.Visible = False
+                txtSv3Connection.Text = ""
+                grpSv3Finland.Visible = False
+                frameExaminationInterval.Visible = False
+                SettFiPriser(0)
+        End Select
+
+        ShowDebit()
+        ShowSpecialist()
+    End Sub
+
+    ''' <summary>
     ''' The text present when the box got focus (_tempText) is protected. Backspace and Delete are
     ''' swallowed when the caret is inside it or at its end, and the caret is moved to the end, so
     ''' only newly added text can be removed.
@@ -41,6 +62,52 @@ Partial Public Class frmJrLinje
     End Sub
 
 
+
+    Private Sub txtMin_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Try
+
+            ' The debit is recalculated only while the minutes field is shown.
+            If Not txtMin.Visible Then Exit Sub
+            SettDeb()
+        Catch ex As Exception
+            VisErr(Me, ex, "frmJrLinje.txtMin_TextChanged")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Only for Danish. The patient share is the total minus the subsidy. For example, tBel 500
+    ''' with txtDKSFU 200 gives txtPat 300. With no total, the total is rebuilt as patient share
+    ''' plus subsidy. A result of 0 or less leaves the field empty. bCalculating blocks nested
+    ''' recalculation while tBel and txtPat are being written.
+    ''' </summary>
+    Private Sub txtDKSFU_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim bel As Double
+
+        If OpusLang = SupportedLanguages.da_DK Then 'Bare DK
+            If Not bCalculating Then
+                bCalculating = True
+                If IsNumeric(tBel.Text) Then
+                    txtPat.Text = ""
+                    bel = tBel.Text
+                    If IsNumeric(txtDKSFU.Text) Then bel = bel - txtDKSFU.Text
+                    If bel > 0 Then
+                        txtPat.Text = bel
+                    End If
+                ElseIf IsNumeric(txtPat.Text) Then
+                    tBel.Text = ""
+                    bel = txtPat.Text
+                    If IsNumeric(txtDKSFU.Text) Then bel = bel + txtDKSFU.Text
+                    If bel > 0 Then
+                        tBel.Text = bel
+                    End If
+                Else
+                    tBel.Text = ""
+                    txtPat.Text = ""
+                End If
+                bCalculating = False
+            End If
+        End If
+    End Sub
 
     ''' <summary>
     ''' Saves the root-canal measurements of canal rows 0 to 6 as one Endo row and returns its
