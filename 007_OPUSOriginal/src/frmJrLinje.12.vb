@@ -131,6 +131,79 @@ Partial Public Class frmJrLinje
     Private Sub cboTid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTid.Click
     End Sub
 
+    Private Sub cboTid_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTid.SelectedIndexChanged
+
+        ' This is updated even during startup. Only the price recalculation below is skipped then.
+        m_lNoRefSats = GetItemData(Me.cboRef, Me.cboRef.SelectedIndex)
+
+        If Not bStartup Then
+
+            Dim dBelL As Double
+            Dim sSQL As String
+
+            If IsNumeric(tBel.Text) Then
+
+                ' For code 501 and its time variants, the rate is fetched again as "501" plus the
+                ' time item data. For example, item data 20 gives "50120".
+                If lblRefTakstVerdi.Text = "501" Or lblRefTakstVerdi.Text = "50130" Or lblRefTakstVerdi.Text = "50120" Or lblRefTakstVerdi.Text = "50115" Or lblRefTakstVerdi.Text = "50110" Then
+
+                    sSQL = "501" & GetItemData(cboTid, cboTid.SelectedIndex)
+                    HentNoTrRef(sSQL)
+
+                End If
+
+                SettNoRefusjonPriser()
+
+                dBelL = CDbl(tBel.Text)
+                ' The time item data is appended to the rate code shown in the label. It is only
+                ' appended when the amount is numeric.
+                SettNoPriser(dBelL, BStr(lblRefTakstVerdi.Text) & GetItemData(cboTid, cboTid.SelectedIndex))
+                Line7.Visible = True
+                lblRefusjon.Visible = True
+                ' The time combo replaces both reference combos in the same slot.
+                cboRef.Visible = False
+                cboRefOrto.Visible = False
+                cboTid.Visible = True
+                lblRefusjon.Text = "Tidsbruk"
+
+            ElseIf tBel.Text <> "" Then
+
+                If lblRefTakstVerdi.Text = "501" Or lblRefTakstVerdi.Text = "50130" Or lblRefTakstVerdi.Text = "50120" Or lblRefTakstVerdi.Text = "50115" Or lblRefTakstVerdi.Text = "50110" Then
+
+                    sSQL = "501" & GetItemData(cboTid, cboTid.SelectedIndex)
+                    HentNoTrRef(sSQL)
+
+                End If
+
+                ' Text that is not a number resets to 0, and the price is set without the time
+                ' suffix.
+                tBel.Text = 0
+
+                dBelL = CDbl(tBel.Text)
+                SettNoPriser(dBelL, BStr(lblRefTakstVerdi.Text))
+
+                tBel.Focus()
+                selText(tBel)
+
+
+            Else
+
+                If lblRefTakstVerdi.Text = "501" Or lblRefTakstVerdi.Text = "50130" Or lblRefTakstVerdi.Text = "50120" Or lblRefTakstVerdi.Text = "50115" Or lblRefTakstVerdi.Text = "50110" Then
+
+                    sSQL = "501" & GetItemData(cboTid, cboTid.SelectedIndex)
+                    HentNoTrRef(sSQL)
+
+                End If
+
+                dBelL = 0
+                ' An empty amount gives price 0 with rate 0.
+                SettNoPriser(dBelL, 0)
+
+            End If
+        End If
+
+    End Sub
+
     Private Sub cmdAddFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAddFile.Click
         Try
 

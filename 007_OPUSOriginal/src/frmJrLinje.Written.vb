@@ -71,4 +71,21 @@ Partial Public Class frmJrLinje
         End Select
     End Sub
 
+    ' HentNoTrRef stood nowhere: written from its callers (cboTid_SelectedIndexChanged, the refund-rate and frikort
+    ' handlers: the reference rate of the shown tariff code looked up again) as the yearly lookups of this form that
+    ' CheckInsurance picks by insurance system (HentNoTrRef2015 for 2015-2018, HentNoTrRef2019 for 2019-2021,
+    ' HentNoTrRef2022 from 2022), the earliest of them, HentNoTrRef2012, for the years before 2015.
+    Private Function HentNoTrRef(ByRef sTakstNr As String) As Integer
+        Select Case InsuranceSystem
+            Case Is >= Norsk.OpusNInsuranceSystem.IS2022
+                Return HentNoTrRef2022(sTakstNr)
+            Case Is >= Norsk.OpusNInsuranceSystem.IS2019
+                Return HentNoTrRef2019(sTakstNr)
+            Case Is >= Norsk.OpusNInsuranceSystem.IS2015
+                Return HentNoTrRef2015(sTakstNr)
+            Case Else
+                Return HentNoTrRef2012(sTakstNr)
+        End Select
+    End Function
+
 End Class
