@@ -49,4 +49,46 @@ Public Class JournalLineRefundTests
         Assert.Equal(Microsoft.VisualBasic.Format(300.0, "Standard"), f.txtDKdanmark.Text)
     End Sub
 
+    ' Norway (IS2007, the general refund rule): the fee is the public fee of the checked price level, the refund the
+    ' public refund of a Tak2 line (halved under refund code 6, the whole public fee with a frikort), the patient pays
+    ' the rest of the charged amount (SettNoPriser, reached the way the amount and refund-rate handlers reach it).
+    <Fact>
+    Public Sub NorwegianLineRefundFollowsRefundCodeAndFrikort()
+        Dim f As frmJrLinje = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmJrLinje)), frmJrLinje)
+        ' The controls SettNoPriser reads and writes, made plainly (WithEvents backing fields, so no handler runs).
+        For Each fi As FieldInfo In GetType(frmJrLinje).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
+            If fi.GetValue(f) Is Nothing AndAlso fi.FieldType.Assembly Is GetType(Control).Assembly AndAlso GetType(Control).IsAssignableFrom(fi.FieldType) AndAlso Not fi.FieldType.IsAbstract Then
+                fi.SetValue(f, Activator.CreateInstance(fi.FieldType))
+            End If
+        Next
+        SetField(f, "InsuranceSystem", Norsk.OpusNInsuranceSystem.IS2007)
+        SetField(f, "m_lNoRefType", CInt(Norsk.OpusNRefType.Tak2))
+        SetField(f, "m_lNoOffHon1M", 800.0)
+        SetField(f, "m_lNoOffRef1", 500.0)
+        Dim dekning As ComboBox = CType(GetType(frmJrLinje).GetField("_cboDekning", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ComboBox)
+        dekning.Items.AddRange(New Object() {"", "Tak2"})
+        dekning.SelectedIndex = 1
+        Dim refCode As ComboBox = CType(GetType(frmJrLinje).GetField("_cboRef", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ComboBox)
+        refCode.Items.AddRange(New Object() {"", "Nedsatt"})
+        Microsoft.VisualBasic.Compatibility.VB6.SetItemData(refCode, 1, 6)
+        refCode.SelectedIndex = 0
+        f.optPriceType2.Checked = True
+        Dim settNoPriser As MethodInfo = GetType(frmJrLinje).GetMethod("SettNoPriser", BindingFlags.Instance Or BindingFlags.NonPublic)
+
+        settNoPriser.Invoke(f, New Object() {1000.0, ""})
+        ' Public fee 800, public refund 500: of the 1000 charged the patient pays 500.
+        Assert.Equal(New String() {"800", "500", "500", "500"}, New String() {f.lblHon.Text, f.lblRef.Text, f.txtDKSFU.Text, f.txtPat.Text})
+
+        refCode.SelectedIndex = 1
+        settNoPriser.Invoke(f, New Object() {1000.0, ""})
+        ' Refund code 6 halves the public fee and refund: 250 refunded, 750 for the patient.
+        Assert.Equal(New String() {"400", "250", "250", "750"}, New String() {f.lblHon.Text, f.lblRef.Text, f.txtDKSFU.Text, f.txtPat.Text})
+
+        refCode.SelectedIndex = 0
+        f.chkFrikort.Checked = True
+        settNoPriser.Invoke(f, New Object() {1000.0, ""})
+        ' With a frikort the whole public fee is refunded.
+        Assert.Equal(New String() {"800", "200"}, New String() {f.txtDKSFU.Text, f.txtPat.Text})
+    End Sub
+
 End Class
