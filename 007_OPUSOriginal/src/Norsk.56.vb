@@ -197,6 +197,10 @@ Partial Public Module Norsk
         IS2026 = 202601
         ' frmdeftrygd's price lists of the 2022 system (SAM): the same year*100+1 value under its other name.
         System_SAM_2022_01 = IS2022
+        ' frmJrLinje and frmJrBehTid: IS200801 is IS2008 under its other name. System200807 is the value frmJrLinje compares
+        ' _insuranceSystem with (= 200807 in ShowJaw and SetTVR2008: the dental care support of July 2008): new.
+        IS200801 = IS2008
+        System200807 = 200807 ' new
     End Enum
 
     Public Enum OpusNRefType25

@@ -134,6 +134,10 @@ Partial Public Class frmJrLinje
 
 #Region "Functions"
 
+    Private Sub txtDiscount_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If txtMoms.Visible Then setMoms()
+    End Sub
+
     Private Function AntallFlater() As Short
         Try
             Dim strH As String

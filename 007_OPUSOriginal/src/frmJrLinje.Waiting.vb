@@ -10,46 +10,6 @@ Imports OPUS.Data
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Class frmJrLinje
-	Private Sub setMoms()
-		Dim sum As Double
-		
-		Try
-			' A non-numeric fee counts as 0.
-			If IsNumeric(tBel.Text) Then
-				sum = CDbl(tBel.Text)
-			End If
-			
-			' Discount applies only under System200807. If it exceeds the fee, the sum is set
-			' to 0, the user is warned and the discount is set to the fee.
-			If _insuranceSystem = Norsk.OpusNInsuranceSystem.System200807 Then
-				If IsNumeric(txtDiscount.Text) Then
-					sum = sum - CDbl(txtDiscount.Text)
-					If sum < 0 Then
-						sum = 0
-						Call OPUS.UI.General.UserMessage.ShowWarning("Kan inte ge mer rabatt än arvodet är. Sätter rabatten till " & tBel.Text & "kr")
-						txtDiscount.Text = tBel.Text
-					End If
-				End If
-			End If
-			
-			If sum <> 0 AndAlso _rowSelected = True Then
-				If Not IsDbNull(_selectedRow("VAT_ID")) Then
-					' VAT = sum × VATValue / 100, e.g. 1000 at 25 gives 250. A zero sum, no
-					' selected row or a row without VAT_ID gives 0.
-					txtMoms.Text = VB6.Format((sum * ikkeNullTall(_selectedRow("VATValue"))) * 0.01, "fixed")
-				Else
-					txtMoms.Text = 0
-				End If
-			Else
-				txtMoms.Text = 0
-			End If
-			
-		Catch exp As System.Exception
-			Call VisErr(Me, exp, "frmJrLinje.setMoms")
-		End Try
-		
-	End Sub
-
 	Private Function SkapaAb(ByRef PID As Integer, ByRef Belop As Double, ByRef Contract_ID As Integer, ByRef startDate As Date) As Integer
            Dim returnvalue As Integer
 		Try
@@ -5129,10 +5089,6 @@ CancelSave:
         Catch exc As Exception
             ErrMod.VisErr(Me, exc, "frmJrLinje.pbVisForhåndslagring_Click")
         End Try
-    End Sub
-
-    Private Sub txtDiscount_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        If txtMoms.Visible Then setMoms()
     End Sub
 
     ''' <summary>
