@@ -1,9 +1,13 @@
-' Members of frmJrLinje moved unchanged out of its pieces (s4-forms2). They wait for what stands nowhere or is left out:
-' Norsk.SettNoRef and SettNoRef14-26 (the later yearly refund rules), the Norsk enums' later members (System200807, IS200801),
-' UsedLanguage/SupportedLanguages/Språkkod and the SE/DK/FI/IS_Renamed language constants, FillcboNODekning (Norsk.27.Gaps),
-' the windows frm_KjeveOrt, frmEpicrisis, HenvNy, frmDKDiagnostic, frm_Tekniker, frmTimepriser, frmMotivation, frm_VelgDiagnose and
-' Journal (left out), Patient members (CountySetting, CostCenter, RespEmployee ...), FKServiceVersion members, DentalWebService's
-' TandenSaveDentalCareContract_V2-V8, and members of this form that wait here themselves (SettPriser, SettNoPriser, SettDeb, HentData ...).
+' Members of frmJrLinje moved unchanged out of its pieces (s4-forms2). They wait for what stands nowhere or is left out
+' (first errors, re-checked s6-e3): UsedLanguage.InsuranceNo (ShowJaw, dgvTreatments_Click/_SelectionChanged: its callers set
+' Norway's coverage lock under it, yet ShowJaw tells it from Norwegian), Norsk.OpusLanguage (SettTimepriser, Lagre),
+' modIslandsk's SetRefundRateIs/SetRefundRateOrthoIs/SettRefundIs and PatientClassIs.Klasse2/3 (SettIsPriser, and through it
+' optPriceType_CheckedChanged and tBel_TextChanged), modDansk.OpusDKSG/DKIsFreeRateNo and Data.DataRow (SettAvListe),
+' FillcboNODekning (Norsk.27.Gaps), FillcboIsDekning/FillcboIsRef/SelectItemInCboRefIs/PasHarFrikort/VisRegBehTid and 022 enum
+' members (LoadForm), LagreNorsk/LagreFinsk/LagreIslandsk, frmDKDiagnostic and Journal.CalculateSVTVR (SaveData), the
+' SaveData(ID, DefaultJaw:=...) signature (Lagre), the windows frm_KjeveOrt, frmEpicrisis, HenvNy, frmMotivation and 032's
+' frmMessageBox, Patient/Customer members (CountySetting, CostCenter, HasDNumber ...), FKServiceVersion members, THStatBas,
+' Svensk's SeValidate and risk members, and members of this form that wait here themselves (ShowJaw, HentData ...).
 Option Strict Off
 Option Explicit On
 Imports OPUS.Data
