@@ -56,7 +56,7 @@ namespace Rallavik.UI.Wpf.Tests
         }
 
         [Fact]
-        public void A_row_counts_the_pockets_of_teeth_and_implants_by_depth_and_the_missing_teeth_from_the_journal()
+        public void A_row_counts_the_pockets_of_teeth_and_implants_by_depth_and_the_missing_decayed_and_filled_teeth_from_the_journal()
         {
             // 11: 2,3,4 -> deepest 4; 12: 6 and A (10); 13: implant with 5; 14: crown on an implant with 2;
             // 15: extracted before the day (sites ignored); 16: extracted on the day, still probed; 21 (9th tooth): 3.
@@ -69,7 +69,19 @@ namespace Rallavik.UI.Wpf.Tests
                 new object[] { (short)17, 20500, 0, 0 },
                 new object[] { (short)46, 20700, 0, 0 });
 
-            var row = new PerioStatisticsRow(Examination(pocket), journal);
+            // The journal's tooth rows (Tann, Kode, CodeX, Surface, Dato, Status) as THStatBas.SjekkPasient reads them.
+            var toothRows = new DataTable();
+            toothRows.Columns.Add("Tann", typeof(short));
+            toothRows.Columns.Add("Kode", typeof(short));
+            toothRows.Columns.Add("CodeX", typeof(short));
+            toothRows.Columns.Add("Surface", typeof(int));
+            toothRows.Columns.Add("Dato", typeof(DateTime));
+            toothRows.Columns.Add("Status", typeof(string));
+            toothRows.Rows.Add((short)36, (short)10000, (short)3, 8, new DateTime(2026, 1, 5), "U");       // decayed, occlusal
+            toothRows.Rows.Add((short)26, (short)29700, DBNull.Value, 40, new DateTime(2025, 6, 1), "U");  // filled, mesial and occlusal
+            toothRows.Rows.Add((short)21, (short)10000, (short)4, 8, new DateTime(2026, 3, 3), "U");       // after the day
+
+            var row = new PerioStatisticsRow(Examination(pocket), journal, toothRows);
 
             Assert.Equal(new[] { 4, 1, 2 }, new[] { row.PocketsLess4, row.Pockets45, row.PocketsOver5 });   // 11 (2), 16, 21 | 11 | 12 (2)
             Assert.Equal(new[] { 2, 1, 1 }, new[] { row.TeethsLess4, row.Teeths45, row.TeethsOver5 });
@@ -80,7 +92,9 @@ namespace Rallavik.UI.Wpf.Tests
             Assert.Equal(2, row.MT);                                  // 15 and the prosthesis at 46
             Assert.Equal(10, row.MS);                                 // five surfaces each
             Assert.Equal(3, row.CPITN_max);
-            Assert.Null(row.DMFT);                                    // decayed and filled teeth are recorded nowhere
+            Assert.Equal(new int?[] { 1, 1, 1, 2 }, new[] { row.DT, row.DS, row.FT, row.FS });
+            Assert.Equal(4, row.DMFT);                                // 36 decayed, 15 and 46 missing, 26 filled
+            Assert.Equal(13, row.DMFS);
 
             var print = new DataTable();
             foreach (string column in new[] { "CustomerNo", "PerioTypeString", "DateString", "AmountTeeth", "AmountImplants", "DMFT", "DMFS",
@@ -91,7 +105,7 @@ namespace Rallavik.UI.Wpf.Tests
             DataRow printed = row.FillDataRow(print.NewRow());
             Assert.Equal("1001", printed["CustomerNo"]);
             Assert.Equal("2", printed["BVS"]);
-            Assert.Equal(DBNull.Value, printed["DT"]);
+            Assert.Equal("1", printed["DT"]);
         }
     }
 }

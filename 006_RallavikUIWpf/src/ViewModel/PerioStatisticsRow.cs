@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using OPUS.BusinessLogic.Controllers;
+using OPUS.Original;
 using Rallavik.UI.Wpf.Properties;
 
 namespace Rallavik.UI.Wpf.ViewModel
@@ -13,9 +14,8 @@ namespace Rallavik.UI.Wpf.ViewModel
     /// blank for none, A/B/C for 10/11/12 (BPerios.ConvertValueFromDB). Which teeth are implants or missing on the
     /// examination day comes from the journal's tooth status codes (PerioStatisticsController.GetToothStatus, read as
     /// 007 BPerios.GetToothStatus reads them); CPITN_max and BVS are the latest CPITN and alveolar bone loss codes by
-    /// then (GetCPITN, GetAlveolarBenforlust). Decayed and filled teeth are recorded neither in the examination nor
-    /// by any code that reads the journal (007's THStatBas, which counts them, stands nowhere): DT, DS, FT, FS and the
-    /// DMFT/DMFS sums that need them stay empty (null).
+    /// then (GetCPITN, GetAlveolarBenforlust). Decayed and filled teeth and surfaces by the examination day are counted
+    /// from the journal's tooth rows as the tooth-health statistics count them (007 THStatBas.SjekkPasient).
     /// </summary>
     public class PerioStatisticsRow
     {
@@ -33,7 +33,8 @@ namespace Rallavik.UI.Wpf.ViewModel
         {
         }
 
-        public PerioStatisticsRow(DataRow dr, PerioStatisticsController controller)
+        /// <param name="toothRows">The journal's tooth rows for THStatBas.SjekkPasient; null reads them from the journal.</param>
+        public PerioStatisticsRow(DataRow dr, PerioStatisticsController controller, DataTable toothRows = null)
         {
             this.PID = (int)dr["ActorID"];
             this.CustomerNo = dr["CustomerNo"].ToString();
@@ -41,6 +42,17 @@ namespace Rallavik.UI.Wpf.ViewModel
             this.PDate = dr["PDate"] == DBNull.Value ? DateTime.MinValue : (DateTime)dr["PDate"];
             this.CPITN_max = controller.GetCPITN(this.PID, this.PDate);
             this.BVS = controller.GetAlveolarBenforlust(this.PID, this.PDate);
+
+            int st = 0, dt = 0, mt = 0, ft = 0, ss = 0, ds = 0, ms = 0, fs = 0, noAgeLimit = 0;
+            var other = new int[18];
+            THStatBas.SjekkPasient(this.PID, this.PDate, this.PDate, null, ref st, ref dt, ref mt, ref ft, ref other[0], ref other[1],
+                ref other[2], ref other[3], ref other[4], ref other[5], ref other[6], ref other[7], ref other[8], ref other[9], ref other[10],
+                ref other[11], ref ss, ref ds, ref ms, ref fs, ref other[12], ref other[13], ref noAgeLimit, ref other[14], ref other[15],
+                "", toothRows, false, ref other[16], ref other[17]);
+            this.DT = dt;
+            this.DS = ds;
+            this.FT = ft;
+            this.FS = fs;
 
             Dictionary<int, ToothKind> kinds = GetToothKinds(controller.GetToothStatus(this.PID, this.PDate));
             string pocket = dr["Pocket"] == DBNull.Value ? string.Empty : dr["Pocket"].ToString();
