@@ -20,6 +20,7 @@ using OPUS.UI.Main;
 using OPUS.Original;
 using OPUS.General;
 using OPUS.UI.Scheduler;
+using Resources = OPUS.Main.Properties.Resources;
 
 namespace OPUS.Main
 {
