@@ -1,8 +1,8 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.3.cs; each member with its first error:
-//   private string GetDeliveryTypeDescription(DeliveryMessageType deliveryMessageType)  --  CS0246: The type or namespace name 'DeliveryMessageType' could not be found
-//   private void DeleteSMSPatientWithoutCustomerNo(Booking booking)  --  CS0246: The type or namespace name 'SMS_Type' could not be found
-//   private void SalesOfferSms(object sender, EventArgs e)  --  CS0103: The name 'SMS_State' does not exist in the current context
+//   private string GetDeliveryTypeDescription(DeliveryMessageType deliveryMessageType)  --  CS0117: 'DeliveryMessageType' does not contain a definition for 'PrintInProcess'
+//   private void DeleteSMSPatientWithoutCustomerNo(Booking booking)  --  CS0117: 'SMS_Type' does not contain a definition for 'PatientReminder'
+//   private void SalesOfferSms(object sender, EventArgs e)  --  CS0117: 'SMS_State' does not contain a definition for 'Error'
 //   private void DeliverCallingCard(long originalBookingId, long newBookingId)  --  CS0246: The type or namespace name 'frmPrintRecallCard' could not be found
 //   private void UpdateQuickCallSystemBooking(int ghostBookingId, long newBookingID)  --  CS0117: 'BookingDataSelection' does not contain a definition for 'SchedulerBooking'
 using System;

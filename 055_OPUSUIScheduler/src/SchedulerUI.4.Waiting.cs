@@ -2,13 +2,13 @@
 // Moved unchanged from SchedulerUI.4.cs; each member with its first error:
 //   private void mnuSendSMS_Click(object sender, EventArgs e)  --  CS0117: 'SMS_State' does not contain a definition for 'NotExist'
 //   private void mnuSendSMSReminder_Click(object sender, EventArgs e)  --  CS0117: 'SMS_State' does not contain a definition for 'NotExist'
-//   private void mnuSendEmailReminder_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'AddressProtectionLogin'
-//   private void NewPreblock(object sender, EventArgs e, DataRow drPreblockModel)  --  CS0103: The name 'eFeatures' does not exist in the current context
-//   private void RepeatPreBlock(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'RepeatPreBlock'
+//   private void mnuSendEmailReminder_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'AddressProtectionLogin' and no accessible extension method 'AddressProtectionLogin' accepting a first argument of type 'UIScheduler' could be found
+//   private void NewPreblock(object sender, EventArgs e, DataRow drPreblockModel)  --  CS0117: 'Settings' does not contain a definition for 'PreblockAutoDivision'
+//   private void RepeatPreBlock(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'RepeatPreBlock' and no accessible extension method 'RepeatPreBlock' accepting a first argument of type 'UIScheduler' could be found
 //   private void NewWorkPeriod(bool acceptRecall)  --  CS0117: 'eWorkingHourStatus' does not contain a definition for 'Pending'
 //   private bool OpenNewBooking(object sender)  --  CS0117: 'eSchedulerView' does not contain a definition for 'WorkSchedule'
-//   private void OpenBooking(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBooking'
-//   private void NewBooking(object sender, EventArgs e, string bookingCategoryGUID, int durati  --  CS1061: 'UIScheduler' does not contain a definition for 'CreateBooking'
+//   private void OpenBooking(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBooking' and no accessible extension method 'OpenBooking' accepting a first argument of type 'UIScheduler' could be found
+//   private void NewBooking(object sender, EventArgs e, string bookingCategoryGUID, int durati  --  CS1061: 'UIScheduler' does not contain a definition for 'CreateBooking' and no accessible extension method 'CreateBooking' accepting a first argument of type 'UIScheduler' could be found
 //   internal void IniPlanners()  --  CS0103: The name 'IniPlannerSettings' does not exist in the current context
 //   private void SetPlanner()  --  CS0103: The name 'ShowPlanner' does not exist in the current context
 using System;

@@ -1,21 +1,21 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.5.cs; each member with its first error:
-//   private void IniPlannerSettings(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'ColorToDisplay'
+//   private void IniPlannerSettings(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'ColorToDisplay' and no accessible extension method 'ColorToDisplay' accepting a first argument of type 'OpusAppGrid' could be found
 //   private void SetMenuStartEndTimes(object sender, EventArgs e)  --  CS0029: Cannot implicitly convert type 'System.DateTime' to 'int'
 //   private void Form_KeyUp(object sender, KeyEventArgs e)  --  CS0117: 'Permission' does not contain a definition for 'Money'
-//   private void Colour_Click(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayPride'
-//   private void DragCompleted(object sender, OpusAppDropEventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'CompleteMovement'
-//   private void DragOutsideCompleted(object sender, OpusAppDropEventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'CompleteMovement'
+//   private void Colour_Click(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayPride' and no accessible extension method 'DisplayPride' accepting a first argument of type 'OpusAppGrid' could be found
+//   private void DragCompleted(object sender, OpusAppDropEventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'CompleteMovement' and no accessible extension method 'CompleteMovement' accepting a first argument of type 'SchedulerUI' could be found
+//   private void DragOutsideCompleted(object sender, OpusAppDropEventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'CompleteMovement' and no accessible extension method 'CompleteMovement' accepting a first argument of type 'SchedulerUI' could be found
 //   private void CompleteWorkingHourMovement(object sender, OpusAppDropEventArgs e)  --  CS0117: 'WorkPeriodDataSelection' does not contain a definition for 'Normal'
 //   private static List<int> GetSmsTypesInNewBookings()  --  CS0117: 'SMS_Type' does not contain a definition for 'FirstReminder'
 //   private static void UpdateMovedBookingsBatchHistory(Booking originalBooking, long _newBook  --  CS0117: 'DeliveryMessageType' does not contain a definition for 'SMS'
-//   public void ButtonPlanner_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerDialog'
-//   private void ActivatePatient(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'ActivatePatient'
+//   public void ButtonPlanner_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerDialog' and no accessible extension method 'OpenPlannerDialog' accepting a first argument of type 'UIScheduler' could be found
+//   private void ActivatePatient(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'ActivatePatient' and no accessible extension method 'ActivatePatient' accepting a first argument of type 'UIScheduler' could be found
 //   private void SetMenuRowHeightChecked(object sender, EventArgs e)  --  CS0103: The name 'mnuXheight_Click' does not exist in the current context
 //   public void ShowPlanner(object sender, EventArgs e)  --  CS0103: The name 'IniPlannerSettings' does not exist in the current context
 //   private static ArrayList CreateSmsFromOldBooking(long newBookingID, Booking droppedBooking  --  CS0103: The name 'GetSmsTypesInNewBookings' does not exist in the current context
 //   private static ArrayList CreateSmsFromOldBooking(int oldBookingId, DataRow bookingRow, OPU  --  CS0103: The name 'GetSmsTypesInNewBookings' does not exist in the current context
-//   public void Planner_Changed(object sender, EventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'ShowPlanner'
+//   public void Planner_Changed(object sender, EventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'ShowPlanner' and no accessible extension method 'ShowPlanner' accepting a first argument of type 'SchedulerUI' could be found
 using System;
 using System.Data;
 using System.Drawing;

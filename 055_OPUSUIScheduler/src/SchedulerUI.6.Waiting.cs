@@ -2,7 +2,7 @@
 // Moved unchanged from SchedulerUI.6.cs; each member with its first error:
 //   private void GridSelectionChanged(object sender,OpusAppGridEventArgs e)  --  CS0103: The name 'NewWorkPeriod' does not exist in the current context
 //   private void DoubleClickInGridArea(object sender,OpusAppGridEventArgs e)  --  CS0103: The name 'NewWorkPeriod' does not exist in the current context
-//   public bool BookSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid Boo  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
+//   public bool BookSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid Boo  --  CS0246: The type or namespace name 'frmBooking' could not be found
 //   private bool frmSearch_BookSearchedTime(object sender)  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
 //   private bool SearchFreeBlock(object sender, OpusSearchBookingEventArgs e)  --  CS0266: Cannot implicitly convert type 'int' to 'byte'. An explicit conversion exists
 //   private void PrintAbsentee(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'PrintAbsenteeLetter' and no accessible extension method 'PrintAbsenteeLetter' accepting a first argument of type 'UIScheduler' could be found
@@ -10,7 +10,6 @@
 //   private void DeletePreblockSerie_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblockSerie' and no accessible extension method 'DeletePreblockSerie' accepting a first argument of type 'UIScheduler' could be found
 //   private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'SaveBooking' and no accessible extension method 'SaveBooking' accepting a first argument of type 'UIScheduler' could be found
 //   private void EditPreDef_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBookingModel' and no accessible extension method 'OpenBookingModel' accepting a first argument of type 'UIScheduler' could be found
-//   private void OpenPlannerNote(object sender,OpusAppMouseEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerNote' and no accessible extension method 'OpenPlannerNote' accepting a first argument of type 'UIScheduler' could be found
 //   private void DeleteBooking(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeleteBooking' and no accessible extension method 'DeleteBooking' accepting a first argument of type 'UIScheduler' could be found
 //   private void DisplaySearch()  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private bool FreeAppmtBlockSearched(object sender, OpusSearchBookingEventArgs e)  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
@@ -435,16 +434,6 @@ namespace OPUS.UI.Scheduler
 			_objUI.OpenBookingModel(frmScheduler);
 			_objUI.GetBookingModelDynamic();
 			IniInsertMenu();
-		}
-
-		private void OpenPlannerNote(object sender,OpusAppMouseEventArgs e)
-		{
-			_objUI.OpenPlannerNote(e.Column.PlannerNoteID,e.Column.Date,e.Column.Resource);
-			// Reloads notes for one month on each side of the displayed range, matching what the
-			// view may show.
-			_objUI.GetBookingPlannerNoteDynamic(_objUI.displayFromDate.AddMonths(-1),_objUI.displayToDate.AddMonths(1),OpusGlobal.Instance().ActiveEmployee.ActorID);
-			PopulatePlannerNotes();
-			_appGrid.Invalidate();
 		}
 
 		private void DeleteBooking(object sender, System.EventArgs e)

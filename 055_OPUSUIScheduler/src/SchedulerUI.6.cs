@@ -369,5 +369,15 @@ namespace OPUS.UI.Scheduler
 				_appGrid.Refresh();
 			}
 		}
+
+		private void OpenPlannerNote(object sender,OpusAppMouseEventArgs e)
+		{
+			_objUI.OpenPlannerNote(e.Column.PlannerNoteID,e.Column.Date,e.Column.Resource);
+			// Reloads notes for one month on each side of the displayed range, matching what the
+			// view may show.
+			_objUI.GetBookingPlannerNoteDynamic(_objUI.displayFromDate.AddMonths(-1),_objUI.displayToDate.AddMonths(1),OpusGlobal.Instance().ActiveEmployee.ActorID);
+			PopulatePlannerNotes();
+			_appGrid.Invalidate();
+		}
 	}
 }

@@ -1,13 +1,13 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.9.cs; each member with its first error:
 //   private void opusGlobal_RefreshSchedulerForms(object sender, EventArgs e)  --  CS0234: The type or namespace name 'frmPlanner' does not exist in the namespace 'OPUS.UI.Main'
-//   private void mnuXheight_Click(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'RowHeight'
-//   private void IniMenu()  --  CS1061: 'SchedulerUI' does not contain a definition for 'mnuXheight_Click'
+//   private void mnuXheight_Click(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'RowHeight' and no accessible extension method 'RowHeight' accepting a first argument of type 'OpusAppGrid' could be found
+//   private void IniMenu()  --  CS1061: 'SchedulerUI' does not contain a definition for 'mnuXheight_Click' and no accessible extension method 'mnuXheight_Click' accepting a first argument of type 'SchedulerUI' could be found
 //   private void IniInsertMenuPreblock()  --  CS0103: The name 'mnuPreBlock_Click' does not exist in the current context
 //   private void IniInsertMenuPreblockOld()  --  CS0103: The name 'mnuPreBlock_Click' does not exist in the current context
 //   private void IniInsertMenu()  --  CS0103: The name 'mnuPreDef_Click' does not exist in the current context
 //   private void IniInsertMenuOld()  --  CS0103: The name 'mnuPreDef_Click' does not exist in the current context
-//   private void EmployeeChanged(object sender, EventArgs e)  --  CS0103: The name 'PopulateGrid' does not exist in the current context
+//   private void EmployeeChanged(object sender, EventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'IniInsertMenuPreblock' and no accessible extension method 'IniInsertMenuPreblock' accepting a first argument of type 'SchedulerUI' could be found
 using System;
 using System.Windows.Forms;
 using System.Data;

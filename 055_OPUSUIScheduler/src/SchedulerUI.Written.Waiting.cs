@@ -36,7 +36,6 @@ namespace OPUS.UI.Scheduler
             f.DeletePreBlockSerie += DeletePreblockSerie_Click;
             f.SwitchPlanner += SwitchPlanner_Click;
             f.SearchFreeBlock += SearchFreeBlock;
-            f.OpenPlannerNote += OpenPlannerNote;
             f.DeleteBooking += DeleteBooking;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
             f.MovePatient += MovePatient;

@@ -150,6 +150,7 @@ namespace OPUS.UI.Scheduler
             f.Form_Refresh += RefreshForm;
             f.SchemaBatch_MouseDown += lstSchemaBatch_MouseDown;
             f.ToDay_Click += mnuToDay_Click;
+            f.OpenPlannerNote += OpenPlannerNote;
             _objUI.FindBooking += FindBooking;
             frmScheduler.Closed += delegate
             {

@@ -1,27 +1,19 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.15.cs; each member with its first error:
-//   internal object OpenListWaitingList(Form parentForm, eWatchList typeOfList, eWaitingListMo  --  CS0246: The type or namespace name 'frmWatchList' could not be found
-//   public Form GetAppointmentsForm()  --  CS0246: The type or namespace name 'frmAppointments' could not be found
+//   internal object OpenListWaitingList(Form parentForm, eWatchList typeOfList, eWaitingListMo  --  CS0117: 'eWaitingListMode' does not contain a definition for 'Dialog'
 //   public bool PrintAppointmentsByPatientID(int actorID)  --  CS0234: The type or namespace name 'rptAppointments' does not exist in the namespace 'OPUS.UI.Scheduler.Reports'
-//   public bool printRecallReminder(DataSet ds)  --  CS0117: 'MinorApplicationType' does not contain a definition for 'Public'
-//   public Form GetWaitingListStatisticsForm(bool isStartedFromElderix = false)  --  CS0117: 'frmWaitingListStatistics' does not contain a definition for 'IsStartedFromElderix'
+//   public bool printRecallReminder(DataSet ds)  --  CS0234: The type or namespace name 'rptRecallCard' does not exist in the namespace 'OPUS.UI.Scheduler.Reports'
 //   public Form GetPrintRecallCardsForm()  --  CS0246: The type or namespace name 'frmPrintRecallCard' could not be found
-//   public Form GetBatchBookingsForm()  --  CS0103: The name 'BatchObjectType' does not exist in the current context
+//   public Form GetBatchBookingsForm()  --  CS0246: The type or namespace name 'frmGetBatchBookings' could not be found
 //   public void OpenEmployeeDay(Form parent)  --  CS0246: The type or namespace name 'EmpDayUI' could not be found
 //   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found
-//   public Form GetToDayForm()  --  CS0246: The type or namespace name 'frmToday' could not be found
-//   internal void OpenPlannerNote(int plannerNoteID, DateTime plannerDate, Resource plannerRes  --  CS0246: The type or namespace name 'PlannerNoteUI' could not be found
 //   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found
 //   public void OpenPreblock(Form parentForm)  --  CS0246: The type or namespace name 'frmPreblock' could not be found
-//   public Form GetAppointmentStatistics()  --  CS0246: The type or namespace name 'frmAppointmentStatistics' could not be found
 //   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found
-//   public Form GetResourceForm()  --  CS0246: The type or namespace name 'ResourceUI' could not be found
-//   public void OpenResourceDialog()  --  CS0246: The type or namespace name 'ResourceUI' could not be found
 //   public void OpenPlannerDialog()  --  CS0246: The type or namespace name 'frmPlanner' could not be found
 //   internal DialogResult OpenNewBooking(bool openForm, Form parentForm, ArrayList arrBookings  --  CS0103: The name 'ValidateBookings' does not exist in the current context
 //   private bool CallCenterBookingIsOk(TimeSlots workingHours, Booking booking)  --  CS0117: 'PlannerSettings' does not contain a definition for 'InheritEmpBooking'
-//   public DataSet OpenBookRecall(  --  CS0246: The type or namespace name 'frmBookRecall' could not be found
-//   internal void OpenBooking(Form parentForm, Booking selectedBooking, TimeSlots workinghours  --  CS0246: The type or namespace name 'frmAppointments' could not be found
+//   internal void OpenBooking(Form parentForm, Booking selectedBooking, TimeSlots workinghours  --  CS0103: The name 'AddressProtectionLogin' does not exist in the current context
 //   public void OpenTreatment(Treatment treatment)  --  CS0246: The type or namespace name 'TreatmentUI' could not be found
 using System;
 using System.Collections;
@@ -69,15 +61,6 @@ namespace OPUS.UI.Scheduler
                 throw new Exception("Old function, use GetListWaitingListForm instead");
             }
             return null;
-        }
-
-        public Form GetAppointmentsForm()
-        {
-            // Returns null when no patient is selected, so callers must handle a missing form.
-            if (!OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient))
-                return null;
-
-            return new frmAppointments(this);
         }
 
         public bool PrintAppointmentsByPatientID(int actorID)
@@ -133,14 +116,6 @@ namespace OPUS.UI.Scheduler
 
         }
 
-        public Form GetWaitingListStatisticsForm(bool isStartedFromElderix = false)
-        {
-            return new frmWaitingListStatistics()
-            {
-                IsStartedFromElderix = isStartedFromElderix
-            };
-        }
-
         public Form GetPrintRecallCardsForm()
         {
             return new frmPrintRecallCard();
@@ -166,16 +141,6 @@ namespace OPUS.UI.Scheduler
             opus.RefreshEmployees(this);
         }
 
-        public Form GetToDayForm()
-        {
-            return new frmToday();
-        }
-
-        internal void OpenPlannerNote(int plannerNoteID, DateTime plannerDate, Resource plannerResource)
-        {
-            new PlannerNoteUI(this, plannerNoteID, plannerDate, plannerResource).DisplayDialog();
-        }
-
         public void OpenBookingModel(Form parentForm)
         {
             new frmBookingModel(this).ShowDialog(parentForm);
@@ -189,24 +154,9 @@ namespace OPUS.UI.Scheduler
             GetPreblockModelDynamic();
         }
 
-        public Form GetAppointmentStatistics()
-        {
-            return new frmAppointmentStatistics();
-        }
-
         public Form GetChildAllowanceReport()
         {
             return new frmChildAllowanceReport();
-        }
-
-        public Form GetResourceForm()
-        {
-            return new ResourceUI().frm;
-        }
-
-        public void OpenResourceDialog()
-        {
-            new ResourceUI().DisplayDialog();
         }
 
         public void OpenPlannerDialog()
@@ -316,33 +266,6 @@ namespace OPUS.UI.Scheduler
                 return false;
             }
             return true;
-        }
-
-        public DataSet OpenBookRecall(
-            Form parentForm,
-            DateTime dtmBookFrom,
-            DateTime dtmBookTo,
-            DataSet dsSearchResult,
-            bool recallOtherEmployee,
-            DataRow overrideBookingModel,
-            bool sendToUnverifiedGuardians)
-        {
-            // A fresh transaction ID is generated for every recall-booking session.
-            var transactionID = Guid.NewGuid().ToString();
-
-            new frmBookRecall(
-                dtmBookFrom,
-                dtmBookTo,
-                ref dsSearchResult,
-                transactionID,
-                RectangleClient,
-                recallOtherEmployee,
-                overrideBookingModel,
-                sendToUnverifiedGuardians).ShowDialog(parentForm);
-
-            // The dataset is passed by reference, so the dialog may replace it; the returned value
-            // is whatever the dialog left in it.
-            return dsSearchResult;
         }
 
         internal void OpenBooking(Form parentForm, Booking selectedBooking, TimeSlots workinghours)

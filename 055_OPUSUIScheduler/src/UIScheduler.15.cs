@@ -573,6 +573,75 @@ namespace OPUS.UI.Scheduler
             RefreshFromDB();
             return new SchedulerUI(this, mdiParentSize).frm;
         }
+
+        public Form GetAppointmentsForm()
+        {
+            // Returns null when no patient is selected, so callers must handle a missing form.
+            if (!OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient))
+                return null;
+
+            return new frmAppointments(this);
+        }
+
+        public Form GetWaitingListStatisticsForm(bool isStartedFromElderix = false)
+        {
+            return new frmWaitingListStatistics()
+            {
+                IsStartedFromElderix = isStartedFromElderix
+            };
+        }
+
+        public Form GetToDayForm()
+        {
+            return new frmToday();
+        }
+
+        internal void OpenPlannerNote(int plannerNoteID, DateTime plannerDate, Resource plannerResource)
+        {
+            new PlannerNoteUI(this, plannerNoteID, plannerDate, plannerResource).DisplayDialog();
+        }
+
+        public Form GetAppointmentStatistics()
+        {
+            return new frmAppointmentStatistics();
+        }
+
+        public Form GetResourceForm()
+        {
+            return new ResourceUI().frm;
+        }
+
+        public void OpenResourceDialog()
+        {
+            new ResourceUI().DisplayDialog();
+        }
+
+        public DataSet OpenBookRecall(
+            Form parentForm,
+            DateTime dtmBookFrom,
+            DateTime dtmBookTo,
+            DataSet dsSearchResult,
+            bool recallOtherEmployee,
+            DataRow overrideBookingModel,
+            bool sendToUnverifiedGuardians)
+        {
+            // A fresh transaction ID is generated for every recall-booking session.
+            var transactionID = Guid.NewGuid().ToString();
+
+            new frmBookRecall(
+                dtmBookFrom,
+                dtmBookTo,
+                ref dsSearchResult,
+                transactionID,
+                RectangleClient,
+                recallOtherEmployee,
+                overrideBookingModel,
+                sendToUnverifiedGuardians).ShowDialog(parentForm);
+
+            // The dataset is passed by reference, so the dialog may replace it; the returned value
+            // is whatever the dialog left in it.
+            return dsSearchResult;
+        }
     }
 
     #endregion

@@ -1,6 +1,6 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.6.cs; each member with its first error:
-//   internal bool DeleteBooking(System.Windows.Forms.Form parentForm, Booking booking, DataSet  --  CS0117: 'Permission' does not contain a definition for 'DELETE'
+//   internal bool DeleteBooking(System.Windows.Forms.Form parentForm, Booking booking, DataSet  --  CS0117: 'BookingDataSelection' does not contain a definition for 'TREATMENT'
 //   internal bool DeleteWorkingHour(System.Windows.Forms.Form parentForm, TimeSlots workingHou  --  CS0117: 'WorkPeriodDataSelection' does not contain a definition for 'WORKPERIOD'
 //   internal bool SaveBooking(System.Windows.Forms.Form parentForm, ArrayList arrBookings, Arr  --  CS0103: The name 'SetEmptyBookingPeriodsToDentist' does not exist in the current context
 using System;

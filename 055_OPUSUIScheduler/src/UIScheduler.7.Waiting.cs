@@ -1,6 +1,6 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.7.cs; each member with its first error:
-//   internal void AddRowsToAutoInvoiceAndDoInvoice(int bookingID)  --  CS1061: 'object' does not contain a definition for 'NullToDecimal'
+//   internal void AddRowsToAutoInvoiceAndDoInvoice(int bookingID)  --  CS0117: 'modFaktura' does not contain a definition for 'IsOcrEnabled'
 //   internal bool CopyWorkingHour(Form parentForm,  --  CS0117: 'eRepeatWorkingHours' does not contain a definition for 'weekdays'
 using System;
 using System.Collections.Generic;

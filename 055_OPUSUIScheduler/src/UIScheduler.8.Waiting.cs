@@ -1,6 +1,6 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.8.cs; each member with its first error:
-//   internal bool CopyWeek(Form parentForm, UIScheduler _objUI, ArrayList timeSlotsToCopy, boo  --  CS0117: 'eBookingStatus' does not contain a definition for 'Absent'
+//   internal bool CopyWeek(Form parentForm, UIScheduler _objUI, ArrayList timeSlotsToCopy, boo  --  CS0117: 'eBookingStatus' does not contain a definition for 'Denied'
 //   internal void ActivatePatient(object sender, Booking selectedBooking)  --  CS0117: 'PlannerSettings' does not contain a definition for 'PlannerDoubleClickAppointment_JournalFields11'
 using System;
 using System.Collections;

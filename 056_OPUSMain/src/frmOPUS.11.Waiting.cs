@@ -519,24 +519,6 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenBookRecall' and no accessible extension method 'OpenBookRecall' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
-        /// <summary>
-        /// Opens booking form
-        /// </summary>
-        /// <returns></returns>
-        private DataSet OpusGlobal_OpenBookRecall(object sender, OpusBookRecallFormEventArgs e)
-        {
-            try
-            {
-                return this.OpenBookRecall(e.ParentForm, e.DtmBookFrom, e.DtmBookTo, e.DS, e.RecallOtherEmployee, e.OverrideBookingModel, e.SendToUnverifiedGuardians);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                return null;
-            }        
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008List' and no accessible extension method 'OpenTVR2008List' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         private void OpusGlobal_OpenSeTVR2008List(object sender, OpenTVR008ListEventArgs e)
         {

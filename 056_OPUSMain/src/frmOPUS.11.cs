@@ -553,5 +553,22 @@ namespace OPUS.Main
                 this.HandleError(err);
             }
         }
+
+        /// <summary>
+        /// Opens booking form
+        /// </summary>
+        /// <returns></returns>
+        private DataSet OpusGlobal_OpenBookRecall(object sender, OpusBookRecallFormEventArgs e)
+        {
+            try
+            {
+                return this.OpenBookRecall(e.ParentForm, e.DtmBookFrom, e.DtmBookTo, e.DS, e.RecallOtherEmployee, e.OverrideBookingModel, e.SendToUnverifiedGuardians);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                return null;
+            }        
+        }
     }
 }

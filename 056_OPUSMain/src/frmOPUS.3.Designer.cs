@@ -403,6 +403,7 @@ namespace OPUS.Main
             this.mnuAppointments.Name = "mnuAppointments";
             this.mnuAppointments.Size = new System.Drawing.Size(218, 22);
             this.mnuAppointments.Text = "Appointments";
+            this.mnuAppointments.Click += new System.EventHandler(this.mnuAppointments_Click);
             //
             // mnuPatientWaitingList
             //
@@ -490,6 +491,7 @@ namespace OPUS.Main
             mnuWatchListAll.Name = "mnuWatchListAll";
             mnuWatchListAll.Size = new System.Drawing.Size(181, 22);
             mnuWatchListAll.Text = "All";
+            mnuWatchListAll.Click += new System.EventHandler(this.mnuWatchListAll_Click);
             // 
             // toolStripSeparator1
             // 
@@ -501,30 +503,35 @@ namespace OPUS.Main
             mnuAbsenteeAppmnts.Name = "mnuAbsenteeAppmnts";
             mnuAbsenteeAppmnts.Size = new System.Drawing.Size(181, 22);
             mnuAbsenteeAppmnts.Text = "Absentee Appmnts.";
+            mnuAbsenteeAppmnts.Click += new System.EventHandler(this.mnuAbsenteeAppmnts_Click);
             // 
             // mnuCancelledAppmnts
             // 
             mnuCancelledAppmnts.Name = "mnuCancelledAppmnts";
             mnuCancelledAppmnts.Size = new System.Drawing.Size(181, 22);
             mnuCancelledAppmnts.Text = "Cancelled Appmnts.";
+            mnuCancelledAppmnts.Click += new System.EventHandler(this.mnuCancelledAppmnts_Click);
             // 
             // mnuWatchListWaitingList
             // 
             mnuWatchListWaitingList.Name = "mnuWatchListWaitingList";
             mnuWatchListWaitingList.Size = new System.Drawing.Size(181, 22);
             mnuWatchListWaitingList.Text = "Waiting List";
+            mnuWatchListWaitingList.Click += new System.EventHandler(this.mnuWatchListWaitingList_Click);
             // 
             // mnuQCS
             // 
             mnuQCS.Name = "mnuQCS";
             mnuQCS.Size = new System.Drawing.Size(181, 22);
             mnuQCS.Text = "QCS";
+            mnuQCS.Click += new System.EventHandler(this.mnuQCS_Click);
             // 
             // mnuPlannedTreatment
             // 
             mnuPlannedTreatment.Name = "mnuPlannedTreatment";
             mnuPlannedTreatment.Size = new System.Drawing.Size(181, 22);
             mnuPlannedTreatment.Text = "Planned treatment";
+            mnuPlannedTreatment.Click += new System.EventHandler(mnuPlannedTreatment_Click);
             // 
             // mnuStatistics
             // 
@@ -538,6 +545,7 @@ namespace OPUS.Main
             mnuWaitingListStatistics.Name = "mnuWaitingListStatistics";
             mnuWaitingListStatistics.Size = new System.Drawing.Size(177, 22);
             mnuWaitingListStatistics.Text = "Absentee/Canceled";
+            mnuWaitingListStatistics.Click += new System.EventHandler(this.mnuAbsenteeCanceled_Click);
             // 
             // toolStripSeparator8
             // 
@@ -583,6 +591,7 @@ namespace OPUS.Main
             this.mnuAppointmentStatistics.Name = "mnuAppointmentStatistics";
             this.mnuAppointmentStatistics.Size = new System.Drawing.Size(238, 22);
             this.mnuAppointmentStatistics.Text = "Appointment statistics";
+            this.mnuAppointmentStatistics.Click += new System.EventHandler(this.mnuAppointmentStatistics_Click);
             // 
             // mnuPivotReports
             // 
@@ -985,6 +994,7 @@ namespace OPUS.Main
             this.mnuResources.Name = "mnuResources";
             this.mnuResources.Size = new Size(251, 22);
             this.mnuResources.Text = "Resources";
+            this.mnuResources.Click += new System.EventHandler(mnuResources_Click);
             //
             // mnuPreblock
             //
@@ -1030,6 +1040,7 @@ namespace OPUS.Main
             this.mnuBookingCategory.Name = "mnuBookingCategory";
             this.mnuBookingCategory.Size = new Size(251, 22);
             this.mnuBookingCategory.Text = "Bookingcategories";
+            this.mnuBookingCategory.Click += new System.EventHandler(mnuBookingCategory_Click);
             //
             // mnuNhnforkeregSettings
             //

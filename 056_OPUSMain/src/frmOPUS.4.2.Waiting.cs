@@ -39,19 +39,6 @@ namespace OPUS.Main
             OpenPaymentSurvey(false);
         }
 
-        // waits for: The name 'OpenAppointmentStatistics' does not exist in the current context
-        private void mnuAppointmentStatistics_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenAppointmentStatistics(false);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: The name 'OpenPatientNotepad' does not exist in the current context
         private void mnuNotes_Click(object sender, EventArgs e)
         {
@@ -112,24 +99,6 @@ namespace OPUS.Main
                 HandleError(exc);
                 this.cmdHelfoInfo.Enabled = true;
             }
-        }
-
-        // waits for: 'eWatchList' does not contain a definition for 'AbsenteeAppmnts'
-        private void mnuAbsenteeAppmnts_Click(object sender, EventArgs e)
-        {
-            OpenWatchList(eWatchList.AbsenteeAppmnts);
-        }
-
-        // waits for: 'eWatchList' does not contain a definition for 'CancelledAppmnts'
-        private void mnuCancelledAppmnts_Click(object sender, EventArgs e)
-        {
-            OpenWatchList(eWatchList.CancelledAppmnts);
-        }
-
-        // waits for: 'eWatchList' does not contain a definition for 'QCS'
-        private void mnuQCS_Click(object sender, EventArgs e)
-        {
-            OpenWatchList(eWatchList.QCS);
         }
 
         // waits for: 'frmOPUS' does not contain a definition for 'OpenRecordText' and no accessible extension method 'OpenRecordText' accepting a first argument of type 'frmOPUS' could be found
@@ -448,24 +417,6 @@ namespace OPUS.Main
         private void mnuDeletedPeriodonticsCharts_Click(object sender, EventArgs e)
         {
             OpenPeriodontal(true);
-        }
-
-        // waits for: The name 'OpenWatchList' does not exist in the current context
-        private void mnuWatchListAll_Click(object sender, EventArgs e)
-        {
-            OpenWatchList(eWatchList.All);
-        }
-
-        // waits for: The name 'OpenWatchList' does not exist in the current context
-        private void mnuWatchListWaitingList_Click(object sender, EventArgs e)
-        {
-            OpenWatchList(eWatchList.WaitingList);
-        }
-
-        // waits for: The name 'OpenWatchList' does not exist in the current context
-        private void mnuPlannedTreatment_Click(object sender, EventArgs e)
-        {
-            OpenWatchList(eWatchList.PlannedTreatment);
         }
 
         // waits for: The name 'OpenSFMNotification' does not exist in the current context

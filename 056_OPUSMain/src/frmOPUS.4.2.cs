@@ -186,22 +186,40 @@ namespace OPUS.Main
         #endregion
         #region Monitorlistor
         #region mnuWatchListAll_Click
-
+        private void mnuWatchListAll_Click(object sender, EventArgs e)
+        {
+            OpenWatchList(eWatchList.All);
+        }
         #endregion
         #region mnuAbsenteeAppmnts_Click
-
+        private void mnuAbsenteeAppmnts_Click(object sender, EventArgs e)
+        {
+            OpenWatchList(eWatchList.AbsenteeAppmnts);
+        }
         #endregion
         #region mnuCancelledAppmnts_Click
-
+        private void mnuCancelledAppmnts_Click(object sender, EventArgs e)
+        {
+            OpenWatchList(eWatchList.CancelledAppmnts);
+        }
         #endregion
         #region mnuWatchListWaitingList_Click
-
+        private void mnuWatchListWaitingList_Click(object sender, EventArgs e)
+        {
+            OpenWatchList(eWatchList.WaitingList);
+        }
         #endregion
         #region mnuQCS_Click
-
+        private void mnuQCS_Click(object sender, EventArgs e)
+        {
+            OpenWatchList(eWatchList.QCS);
+        }
         #endregion
         #region mnuPlannedTreatment_Click
-
+        private void mnuPlannedTreatment_Click(object sender, EventArgs e)
+        {
+            OpenWatchList(eWatchList.PlannedTreatment);
+        }
         #endregion
         #endregion
         #region Registreringstekster
@@ -789,6 +807,18 @@ namespace OPUS.Main
             {
                 Messenger messenger = new Messenger();
                 messenger.Show();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuAppointmentStatistics_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenAppointmentStatistics(false);
             }
             catch (Exception exc)
             {

@@ -82,23 +82,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'BookingCategoryUI' could not be found
-        private void mnuBookingCategory_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                BookingCategoryUI bookingCategoryUI = new BookingCategoryUI(ObjUIScheduler);
-                bookingCategoryUI.DisplayDialog();
-                // Appointments are refreshed after the dialog so that category changes show in the
-                // scheduler.
-                ObjUIScheduler.RefreshAppointments(null);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'SFMLogin' does not exist in the current context
         /// <summary>
         /// Sikrer at Helsenorge sin SFM login blir åpnet.

@@ -367,5 +367,21 @@ namespace OPUS.Main
                     this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PreblockModel), MessageQueues.Main);
             RefreshAllForms();
         }
+
+        private void mnuBookingCategory_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                BookingCategoryUI bookingCategoryUI = new BookingCategoryUI(ObjUIScheduler);
+                bookingCategoryUI.DisplayDialog();
+                // Appointments are refreshed after the dialog so that category changes show in the
+                // scheduler.
+                ObjUIScheduler.RefreshAppointments(null);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -210,8 +210,6 @@ namespace OPUS.Main
             this.menuPatient.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 439
             this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
-            // line 455
-            this.mnuAppointments.Click += new System.EventHandler(this.mnuAppointments_Click);
             // line 462
             this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
             // line 483
@@ -228,28 +226,12 @@ namespace OPUS.Main
             menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 537
             this.mnuArchiveList.Click += new System.EventHandler(this.mnuArchiveList_Click);
-            // line 551
-            mnuWatchListAll.Click += new System.EventHandler(this.mnuWatchListAll_Click);
-            // line 563
-            mnuAbsenteeAppmnts.Click += new System.EventHandler(this.mnuAbsenteeAppmnts_Click);
-            // line 570
-            mnuCancelledAppmnts.Click += new System.EventHandler(this.mnuCancelledAppmnts_Click);
-            // line 577
-            mnuWatchListWaitingList.Click += new System.EventHandler(this.mnuWatchListWaitingList_Click);
-            // line 584
-            mnuQCS.Click += new System.EventHandler(this.mnuQCS_Click);
-            // line 591
-            mnuPlannedTreatment.Click += new System.EventHandler(mnuPlannedTreatment_Click);
-            // line 605
-            mnuWaitingListStatistics.Click += new System.EventHandler(this.mnuAbsenteeCanceled_Click);
             // line 617
             mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
             // line 639
             mnuOralHealth.Click += new System.EventHandler(this.mnuOralHealth_Click);
             // line 647
             mnuSNOMED.Click += new System.EventHandler(this.mnuSNOMED_Click);
-            // line 654
-            this.mnuAppointmentStatistics.Click += new System.EventHandler(this.mnuAppointmentStatistics_Click);
             // line 661
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // line 696
@@ -302,16 +284,12 @@ namespace OPUS.Main
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
             // line 1076
             this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
-            // line 1083
-            this.mnuResources.Click += new System.EventHandler(mnuResources_Click);
             // line 1090
             this.mnuPreblock.Click += new System.EventHandler(mnuPreblock_Click);
             // line 1097
             this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
             // line 1104
             this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
-            // line 1132
-            this.mnuBookingCategory.Click += new System.EventHandler(mnuBookingCategory_Click);
             // line 1147
             this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
             // line 1162

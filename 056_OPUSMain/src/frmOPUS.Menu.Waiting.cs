@@ -482,40 +482,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frmWatchList' could not be found
-        private void OpenWatchList(eWatchList listType)
-        {
-            try
-            {
-                this.Refresh();
-                // The watch list opens with no waiting-list mode, for the given list type.
-                var frmView = new frmWatchList(this.ObjUIScheduler, listType, eWaitingListMode.None);
-                this.OpenForm(frmView, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: 'UIScheduler' does not contain a definition for 'GetAppointmentsForm' and no accessible extension method 'GetAppointmentsForm' accepting a first argument of type 'UIScheduler' could be found
-        private void OpenAppointments()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = this.ObjUIScheduler.GetAppointmentsForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'UIScheduler' does not contain a definition for 'GetPrintRecallCardsForm' and no accessible extension method 'GetPrintRecallCardsForm' accepting a first argument of type 'UIScheduler' could be found
         private void OpenPrintRecallCards()
         {
@@ -592,23 +558,6 @@ namespace OPUS.Main
             catch (Exception ex)
             {
                 HandleError(ex);
-            }
-        }
-
-        // waits for: 'UIScheduler' does not contain a definition for 'OpenBookRecall' and no accessible extension method 'OpenBookRecall' accepting a first argument of type 'UIScheduler' could be found
-        private DataSet OpenBookRecall(Form parentForm, DateTime dtmBookFrom, DateTime dtmBookTo, DataSet dsSearchResult, bool recallOtherEmployee, DataRow overrideBookingModel, bool sendToUnverifiedGuardians)
-        {
-            try
-            {
-                this.Refresh();
-                // Errors are reported here and null is returned, so callers must handle a null
-                // DataSet.
-                return ObjUIScheduler.OpenBookRecall(parentForm, dtmBookFrom, dtmBookTo, dsSearchResult, recallOtherEmployee, overrideBookingModel, sendToUnverifiedGuardians);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-                return null;
             }
         }
 

@@ -418,6 +418,54 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void OpenWatchList(eWatchList listType)
+        {
+            try
+            {
+                this.Refresh();
+                // The watch list opens with no waiting-list mode, for the given list type.
+                var frmView = new frmWatchList(this.ObjUIScheduler, listType, eWaitingListMode.None);
+                this.OpenForm(frmView, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenAppointments()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = this.ObjUIScheduler.GetAppointmentsForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private DataSet OpenBookRecall(Form parentForm, DateTime dtmBookFrom, DateTime dtmBookTo, DataSet dsSearchResult, bool recallOtherEmployee, DataRow overrideBookingModel, bool sendToUnverifiedGuardians)
+        {
+            try
+            {
+                this.Refresh();
+                // Errors are reported here and null is returned, so callers must handle a null
+                // DataSet.
+                return ObjUIScheduler.OpenBookRecall(parentForm, dtmBookFrom, dtmBookTo, dsSearchResult, recallOtherEmployee, overrideBookingModel, sendToUnverifiedGuardians);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                return null;
+            }
+        }
     }
     #endregion frmOPUS
 }

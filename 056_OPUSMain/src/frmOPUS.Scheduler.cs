@@ -41,5 +41,46 @@ namespace OPUS.Main
 			if (frm.SchedulerView != schedulerView)
 				frm.SchedulerView = schedulerView;
 		}
+
+		// Written from their callers (the statistics menus and Elderix's run function): 055's statistics screens
+		// opened as child windows; isStartedFromElderix tells the form that Elderix started it.
+		private void OpenAppointmentStatistics(bool isStartedFromElderix)
+		{
+			try
+			{
+				var newForm = (OPUS.UI.Scheduler.frmAppointmentStatistics)this.ObjUIScheduler.GetAppointmentStatistics();
+				newForm.IsStartedFromElderix = isStartedFromElderix;
+				this.OpenForm(newForm, false, false, true);
+			}
+			catch (Exception ex)
+			{
+				HandleError(ex);
+			}
+		}
+
+		// Written from its caller (the designer wires it to the Resources menu item): 055's resource screen as a dialog.
+		private void mnuResources_Click(object sender, EventArgs e)
+		{
+			try
+			{
+				this.ObjUIScheduler.OpenResourceDialog();
+			}
+			catch (Exception ex)
+			{
+				HandleError(ex);
+			}
+		}
+
+		private void OpenWaitingListStatistics(bool isStartedFromElderix)
+		{
+			try
+			{
+				this.OpenForm(this.ObjUIScheduler.GetWaitingListStatisticsForm(isStartedFromElderix), false, false, true);
+			}
+			catch (Exception ex)
+			{
+				HandleError(ex);
+			}
+		}
     }
 }

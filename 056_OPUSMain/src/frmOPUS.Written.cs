@@ -54,6 +54,7 @@ namespace OPUS.Main
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
             _objGlobal.DelOpenSendSMS = OpusGlobal_OpenSMS;
+            _objGlobal.DelOpenBookRecall = OpusGlobal_OpenBookRecall;
             _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;

@@ -256,14 +256,6 @@ namespace OPUS.Main
             OpenToolsDentiGroup();
         }
 
-
-
-        // waits for: The name 'OpenWaitingListStatistics' does not exist in the current context
-        private void mnuAbsenteeCanceled_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenWaitingListStatistics(false);
-        }
-
         // waits for: The name 'OpenServiceFunctions' does not exist in the current context
         private void mnuServiceFunctions_Click(System.Object sender, System.EventArgs e)
         {
@@ -491,23 +483,6 @@ namespace OPUS.Main
             {
                 HandleError(ex);
             }
-        }
-
-        // waits for: The name 'OpenAppointments' does not exist in the current context
-        /// <summary>
-        /// Logged as a feature start before opening, so the timing includes the opening of the
-        /// appointment book.
-        /// </summary>
-        private void _cmdAppointments_Click(Object eventSender, EventArgs eventArgs)
-        {
-            PerformanceLogger.Instance.FeatureStarted("Appointments_FromButton", "_cmdAppointments_Click");
-            OpenAppointments();
-        }
-
-        // waits for: The name 'OpenAppointments' does not exist in the current context
-        private void mnuAppointments_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAppointments();
         }
 
         // waits for: The name 'OpenSetupWorkstationAccountingLink' does not exist in the current context

@@ -696,5 +696,27 @@ namespace OPUS.Main
             OpenSmsInformation();
         }
 
+
+
+
+        private void mnuAbsenteeCanceled_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenWaitingListStatistics(false);
+        }
+
+        /// <summary>
+        /// Logged as a feature start before opening, so the timing includes the opening of the
+        /// appointment book.
+        /// </summary>
+        private void _cmdAppointments_Click(Object eventSender, EventArgs eventArgs)
+        {
+            PerformanceLogger.Instance.FeatureStarted("Appointments_FromButton", "_cmdAppointments_Click");
+            OpenAppointments();
+        }
+
+        private void mnuAppointments_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAppointments();
+        }
     }
 }

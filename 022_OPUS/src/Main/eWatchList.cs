@@ -20,6 +20,9 @@ namespace OPUS.Main
 		QCS = QuickCallSystem,
 		Canceled = Cancelled,
 		Waitinglist = WaitingList,
-		Waitinglist_ALL = All
+		Waitinglist_ALL = All,
+		// 056's Reports menu names the absentee and cancelled lists as another version did.
+		AbsenteeAppmnts = Absentee,
+		CancelledAppmnts = Cancelled
 	};
 }
