@@ -2,8 +2,8 @@ using OPUS;
 using OPUS.Data.Main;
 using OPUS.Global;
 using OPUS.Main;
-using OPUS.UI.Appointment_Book;
-using OPUS.UI.Detail.Patient;
+// stands nowhere: using OPUS.UI.Appointment_Book;
+// stands nowhere: using OPUS.UI.Detail.Patient;
 using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.UI.Scheduler.Properties;
@@ -844,19 +844,19 @@ namespace OPUS.UI.Scheduler
                     this.cmdWaitingListClick();
                     enableRemoval = true;
                     this._patientListType = OpusPatientListType.WaitingList;
-                    chkRemoveFromList.Text = Resources.frmBooking_RemoveWaiting;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveWaiting;
                 }
                 else if (button == this.cmdCancelled)
                 {
                     this.cmdCancelledClick();
                     this._patientListType = OpusPatientListType.Cancelled;
-                    chkRemoveFromList.Text = Resources.frmBooking_RemoveCancelled;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveCancelled;
                 }
                 else if (button == this.cmdAbsentee)
                 {
                     this.cmdAbsenteeClick();
                     this._patientListType = OpusPatientListType.Absentee;
-                    chkRemoveFromList.Text = Resources.frmBooking_RemoveAbsentee;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
                 }
                 else if (button == this.cmdQuickCall)
                 {
@@ -864,19 +864,19 @@ namespace OPUS.UI.Scheduler
                     this._patientListType = OpusPatientListType.QuickCall;
                     // The quick-call, planned-treatment and control lists reuse the absentee
                     // removal text, although removal stays hidden for them.
-                    chkRemoveFromList.Text = Resources.frmBooking_RemoveAbsentee;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
                 }
                 else if (button == this.cmdPlannedTreatment)
                 {
                     this.cmdPlannedTreatmentClick();
                     this._patientListType = OpusPatientListType.PlannedTreatment;
-                    chkRemoveFromList.Text = Resources.frmBooking_RemoveAbsentee;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
                 }
                 else if (button == this.cmdList)
                 {
                     this.cmdControlListClick();
                     this._patientListType = OpusPatientListType.ControlList;
-                    chkRemoveFromList.Text = Resources.frmBooking_RemoveAbsentee;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
                 }
 
                 if (this._patientListType != OpusPatientListType.None)

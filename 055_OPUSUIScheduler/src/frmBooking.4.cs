@@ -55,9 +55,9 @@ namespace OPUS.UI.Scheduler
             colType.PrintoutText = 1;
             colType.Price = 2;
 
-            gridTreatment.OpusCreateBoolColumn(ref tableStyle, "IsMain", Resources.frmBooking_gridTreatment_Main_Text);
-            gridTreatment.OpusCreateTextBoxColumn(ref tableStyle, "PrintoutText", Resources.frmBooking_gridTreatment_Treatment_Text);
-            gridTreatment.OpusCreateTextBoxColumn(ref tableStyle, "Price", Resources.frmBooking_gridTreatment_Price_Text);
+            gridTreatment.OpusCreateBoolColumn(ref tableStyle, "IsMain", Properties.Resources.frmBooking_gridTreatment_Main_Text);
+            gridTreatment.OpusCreateTextBoxColumn(ref tableStyle, "PrintoutText", Properties.Resources.frmBooking_gridTreatment_Treatment_Text);
+            gridTreatment.OpusCreateTextBoxColumn(ref tableStyle, "Price", Properties.Resources.frmBooking_gridTreatment_Price_Text);
 
             tableStyle.RowHeadersVisible = false;
             tableStyle.GridLineStyle = DataGridLineStyle.None;
@@ -718,7 +718,7 @@ namespace OPUS.UI.Scheduler
             // abandoned.
             if (_booking.Date < DateTime.Now.Date)
             {
-                UserMessage.ShowInformation(Resources.frmbooking_CannotMoveBookingRegisterdInPast);
+                UserMessage.ShowInformation(Properties.Resources.frmbooking_CannotMoveBookingRegisterdInPast);
                 PopulateBookings();
                 return;
             }

@@ -109,7 +109,7 @@ namespace OPUS.UI.Scheduler
             // Index 0 is always the empty default category and index 1 is always a BREAK
             // separator. Selection falls back to index 0 when the booking's category is not found.
             cboCategory.Items.Add(new CboColourItemOpus("",
-                Resources.frmBooking_cboCategory_Text, colour.Name, colour.ToArgb()));
+                Properties.Resources.frmBooking_cboCategory_Text, colour.Name, colour.ToArgb()));
             cboCategory.Items.Add(new CboColourItemOpus("", "BREAK", "BREAK", 0));
             DataRow[] rows;
             bool employeeIsOrthodontist = false;
@@ -169,8 +169,8 @@ namespace OPUS.UI.Scheduler
             bool thereAreAlreadyItems = false;
             listViewBookingCategory.Items.Clear();
             listViewBookingCategory.Groups.Clear();
-            listViewBookingCategory.Groups.Add("Treatment", Resources.frmBooking_gridTreatment_Treatment_Text);
-            listViewBookingCategory.Groups.Add("Other", Resources.frmBooking_Other);
+            listViewBookingCategory.Groups.Add("Treatment", Properties.Resources.frmBooking_gridTreatment_Treatment_Text);
+            listViewBookingCategory.Groups.Add("Other", Properties.Resources.frmBooking_Other);
             foreach(DataRow row in rows)
             {
                 //  check every iteration if we are in old or new list
@@ -254,57 +254,57 @@ namespace OPUS.UI.Scheduler
                 else
                     this.Text = OPUS.UI.General.Properties.Resources.ResText_BookingHeader;
                 grpBooking.Text = OPUS.UI.General.Properties.Resources.ResText_Booking;
-                lblRegDateLabel.Text = Resources.frmBooking_lblRegDateLabel_Text;
-                lblUserLabel.Text = Resources.frmBooking_lblUserLabel_Text + ":";
-                cmdNextFree.Text = Resources.frmBooking_cmdNextFree_Text;
-                lblCategory.Text = Resources.ResText_BookingCategory + ":";
+                lblRegDateLabel.Text = Properties.Resources.frmBooking_lblRegDateLabel_Text;
+                lblUserLabel.Text = Properties.Resources.frmBooking_lblUserLabel_Text + ":";
+                cmdNextFree.Text = Properties.Resources.frmBooking_cmdNextFree_Text;
+                lblCategory.Text = Properties.Resources.ResText_BookingCategory + ":";
                 lblTime.Text = General.Properties.Resources.ResText_Time + ":";
-                lblLength.Text = Resources.frmBooking_lblLength_Text + ":";
+                lblLength.Text = Properties.Resources.frmBooking_lblLength_Text + ":";
                 lblEmployee.Text = General.Properties.Resources.ResText_Employee + ":";
                 lblBusiness.Text = General.Properties.Resources.ResText_Business + ":";
                 lblResource.Text = General.Properties.Resources.ResText_Resource + ":";
                 lblDate.Text = General.Properties.Resources.ResText_Date + ":";
-                grpBookingText.Text = Resources.frmBooking_lblBookingText_Text;
+                grpBookingText.Text = Properties.Resources.frmBooking_lblBookingText_Text;
                 toolTip.SetToolTip(cmdDelete, General.Properties.Resources.cmdDelete_Text);
                 toolTip.SetToolTip(cmdUndo, General.Properties.Resources.cmdUndo_Text);
                 cmdOK.Text = General.Properties.Resources.cmdOK_Text;
                 cmdCancel.Text = General.Properties.Resources.cmdCancel_Text;
-                grpRecall.Text = Resources.frmBooking_grpRecall_Text;
-                chkMoveNextRecall.Text = Resources.frmBooking_chkMoveNextRecall_Text;
-                opYes.Text = Resources.frmBooking_opYes_Text;
-                opNo.Text = Resources.frmBooking_opNo_Text;
+                grpRecall.Text = Properties.Resources.frmBooking_grpRecall_Text;
+                chkMoveNextRecall.Text = Properties.Resources.frmBooking_chkMoveNextRecall_Text;
+                opYes.Text = Properties.Resources.frmBooking_opYes_Text;
+                opNo.Text = Properties.Resources.frmBooking_opNo_Text;
                 grpSMS.Text = General.Properties.Resources.ResText_SMS;
                 cmdSMS.Text = General.Properties.Resources.ResText_SMS;
-                chkSMS.Text = Resources.frmBooking_chkSMS_Text;
-                cmdNewPatient.Text = Resources.frmBooking_cmdNewPatient_Text + "...";
-                cmdAppText.Text = Resources.frmBooking_cmdAppText_Text + "...";
+                chkSMS.Text = Properties.Resources.frmBooking_chkSMS_Text;
+                cmdNewPatient.Text = Properties.Resources.frmBooking_cmdNewPatient_Text + "...";
+                cmdAppText.Text = Properties.Resources.frmBooking_cmdAppText_Text + "...";
                 grpPatient.Text = General.Properties.Resources.ResText_Patient;
-                chkRemoveFromList.Text = Resources.frmBooking_chkRemoveFromList_Text;
+                chkRemoveFromList.Text = Properties.Resources.frmBooking_chkRemoveFromList_Text;
                 lblPatientName.Text = General.Properties.Resources.ResText_Name + ":";
-                lblPatientPersonalNo.Text = Resources.frmBooking_lblPatientPersonalNo_Text + ":";
+                lblPatientPersonalNo.Text = Properties.Resources.frmBooking_lblPatientPersonalNo_Text + ":";
                 lblPatientNo.Text = General.Properties.Resources.ResText_CustNo + ":";
-                chkPrint.Text = Resources.ResText_Print;
+                chkPrint.Text = Properties.Resources.ResText_Print;
                 grpTreatment.Text = General.Properties.Resources.ResText_Treatment;
                 cmdAdd.Text = General.Properties.Resources.cmdAdd_Text;
                 lblAmount.Text = General.Properties.Resources.ResText_Amount;
-                optOwn.Text = Resources.ResText_Own;
-                optHigh.Text = Resources.ResText_High;
-                optMiddle.Text = Resources.ResText_Middle;
-                optLow.Text = Resources.ResText_Low;
+                optOwn.Text = Properties.Resources.ResText_Own;
+                optHigh.Text = Properties.Resources.ResText_High;
+                optMiddle.Text = Properties.Resources.ResText_Middle;
+                optLow.Text = Properties.Resources.ResText_Low;
                 lblPriceList.Text = General.Properties.Resources.ResText_PriceList;
                 lblTotalCaption.Text = General.Properties.Resources.ResText_Total;
-                lblPride.Text = Resources.ResText_Pride;
-                cmdPreDef.Text = Resources.frmBooking_cmdPreDef_Text;
-                grpReg.Text = Resources.frmBooking_grpReg_Text;
-                grpQCS.Text = Resources.frmBooking_grpQCS_Text;
-                chkQCS.Text = Resources.frmBooking_chkQCS_Text;
-                grpAppText.Text = Resources.frmBooking_grpAppText_Text;
-                cmdTreatments.Text = Resources.frmBooking_cmdTreatments_Text;
-                cmdAppBookText.Text = Resources.frmBooking_cmdAppBookText_Text;
-                cmdList.Text = Resources.frmBooking_cmdList_Text;
+                lblPride.Text = Properties.Resources.ResText_Pride;
+                cmdPreDef.Text = Properties.Resources.frmBooking_cmdPreDef_Text;
+                grpReg.Text = Properties.Resources.frmBooking_grpReg_Text;
+                grpQCS.Text = Properties.Resources.frmBooking_grpQCS_Text;
+                chkQCS.Text = Properties.Resources.frmBooking_chkQCS_Text;
+                grpAppText.Text = Properties.Resources.frmBooking_grpAppText_Text;
+                cmdTreatments.Text = Properties.Resources.frmBooking_cmdTreatments_Text;
+                cmdAppBookText.Text = Properties.Resources.frmBooking_cmdAppBookText_Text;
+                cmdList.Text = Properties.Resources.frmBooking_cmdList_Text;
                 _resChoosePatient = General.Properties.Resources.ResText_ChoosePatient;
-                mnuItemResetToDefault.Text = Resources.frmBooking_mnuSetStandard_Text;
-                lblWeekDay.Text = Resources.frmBooking_lblWeekday_Text;
+                mnuItemResetToDefault.Text = Properties.Resources.frmBooking_mnuSetStandard_Text;
+                lblWeekDay.Text = Properties.Resources.frmBooking_lblWeekday_Text;
 
                 // Each watch-list resource string holds two parts. GetLeftText gives the button
                 // caption and GetRightText gives its tooltip.
@@ -649,14 +649,14 @@ namespace OPUS.UI.Scheduler
                 // PrideChanged(true) runs only when the user answers Yes.
                 if (_increased)
                 {
-                    if (UserMessage.ShowQuestion(this, Resources.ResText_IncreasedDuration + "\n" + Resources.ResText_IncreasedDurationAdd) == DialogResult.Yes)
+                    if (UserMessage.ShowQuestion(this, Properties.Resources.ResText_IncreasedDuration + "\n" + Properties.Resources.ResText_IncreasedDurationAdd) == DialogResult.Yes)
                     {
                         PrideChanged(true);
                     }
                 }
                 else if (_decreased)
                 {
-                    if (UserMessage.ShowQuestion(this, Resources.ResText_DecreasedDuration + "\n" + Resources.ResText_DecreasedDurationReduce) == DialogResult.Yes)
+                    if (UserMessage.ShowQuestion(this, Properties.Resources.ResText_DecreasedDuration + "\n" + Properties.Resources.ResText_DecreasedDurationReduce) == DialogResult.Yes)
                     {
                         PrideChanged(true);
                     }

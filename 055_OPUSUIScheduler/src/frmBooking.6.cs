@@ -6,19 +6,19 @@ using System.Linq;
 using System.Windows.Forms;
 using System.Drawing;
 using OPUS.Global;
-using OPUS.DLL.WebServices;
+// stands nowhere: using OPUS.DLL.WebServices;
 using OPUS.UI.General;
 using OPUS.Main;
 using OPUS.Data.Main;
-using OPUS.BusinessLogic.Calculators;
-using OPUS.BusinessLogic.Calculators.WorkingHours;
-using OPUS.BusinessLogic.Caching.Settings;
+// stands nowhere: using OPUS.BusinessLogic.Calculators;
+// stands nowhere: using OPUS.BusinessLogic.Calculators.WorkingHours;
+// stands nowhere: using OPUS.BusinessLogic.Caching.Settings;
 using DataDynamics.ActiveReports;
 using OPUS.BusinessLogic.Controllers;
 using OPUS.UI.Scheduler.Reports;
 using OPUS.General;
-using OPUS.SMSCentral.SMSLog;
-using OPUS.UI.Scheduler.SS;
+// stands nowhere: using OPUS.SMSCentral.SMSLog;
+// stands nowhere: using OPUS.UI.Scheduler.SS;
 
 namespace OPUS.UI.Scheduler
 {

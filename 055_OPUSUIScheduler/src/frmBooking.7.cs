@@ -10,9 +10,9 @@ using OPUS.UI.Main;
 using OPUS.UI.General;
 using System.Drawing.Printing;
 using OPUS.BusinessLogic;
-using TimeSlots;
+// a class of this part, not a namespace: using TimeSlots;
 
-using OPUSColours;
+// a class of this part, not a namespace: using OPUSColours;
 using OPUS.UI.Scheduler;
 using OPUS.Original;
 

@@ -7,7 +7,7 @@ using System.Drawing;
 using System.Windows.Forms;
 using System.Data;
 using OPUS.Global;
-using OPUS.Log;
+// stands nowhere: using OPUS.Log;
 using OPUS.Main;
 using OPUS.Data.Main;
 using OPUS.BusinessLogic;
