@@ -13,11 +13,11 @@ using OPUS.UI.General;
 using OPUS.UI.Main;
 using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Enums;
-using OPUS.BusinessLogic.General;
+// stands nowhere: using OPUS.BusinessLogic.General;
 using OPUS.UI.Dental.Properties;
-using OPUS.EPrescription.Finnish;
+// stands nowhere: using OPUS.EPrescription.Finnish;
 using System.Collections;
-using OPUS.Original.UI.SpreadSheet;
+// stands nowhere: using OPUS.Original.UI.SpreadSheet;
 using Infragistics.Win.UltraWinGrid;
 
 namespace OPUS.UI.Dental
@@ -406,161 +406,6 @@ namespace OPUS.UI.Dental
                 Cursor = Cursors.Default;
                 throw ex;
             }
-        }
-        private void mnuRollbackItem_Click(object sender, EventArgs e)
-        {
-            if (gridTVRRows.CurrentCell == null) return;
-            try
-            {
-                var drv = (DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
-                DataRowView[] drv2 = null;
-                string sDagenKod = "Kontakta Opus support för dagens kod\nKOD:" + (OpusGlobal.Instance().ActiveBusiness.BLID * 6).ToString();
-                double d = (OpusGlobal.Instance().ActiveBusiness.BLID * 6) * DateTime.Today.ToOADate();
-                short state = Functions.NotDBNullShort(drv["FKResponse"]);
-                if (state == 2 || state == 3) // extra säkerhet
-                {
-                    if (UserMessage.ShowQuestion("Vill du verkligen återföra den valda raden?") != DialogResult.Yes) return;
-                }
-                else
-                {
-                    string sNyttUpp = UserMessage.InputBox(this, "Dagen kod", sDagenKod, "", HorizontalAlignment.Left, 130);
-                    if (sNyttUpp == "" || d != double.Parse(sNyttUpp))
-                    {
-                        UserMessage.ShowWarning("Fel kod angiven!");
-                        return;
-                    }
-                }
-                DataView dv = new DataView(_dsClaimMessage.Tables["SeClaimMessageTreatments"]);
-                List<int> sctIDs = new List<int>();
-                int seclaimmessageID = int.Parse(drv["SeClaimMessageID"].ToString());
-                dv.RowFilter = "SeClaimMessage_ID = " + seclaimmessageID;
-                for (int i = 0; i < dv.Count; i++) sctIDs.Add(int.Parse(dv[i]["Record_ID"].ToString()));
-
-                if (_uiTVR2008Dental.RollBackTVR2008AndSetP100(seclaimmessageID, sctIDs))
-                {
-                    drv2 = new DataRowView[dv.Count];
-                    for (int i = 0; i < dv.Count; i++) drv2[i] = dv[i];
-                    for (int i = 0; i < dv.Count; i++)
-                    {
-                        drv2[i].Row.Delete();
-                        drv2[i].Row.AcceptChanges();
-                    }
-                    drv.Row.Delete();
-                    drv.Row.AcceptChanges();
-                }
-            }
-            catch (Exception ex) { UserMessage.ShowError(ex.Message); }
-        }
-        private void mnuSetClaimID_Click(object sender, EventArgs e)
-        {
-            if (gridTVRRows.CurrentCell == null) return;
-            try
-            {
-                DataRowView drv = (DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
-                string sDagenKod = "Kontakta Opus support för dagens kod\nKOD:" + (OpusGlobal.Instance().ActiveBusiness.BLID * 6).ToString();
-                double d = (OpusGlobal.Instance().ActiveBusiness.BLID * 6) * DateTime.Today.ToOADate();
-                string sNyttUpp = UserMessage.InputBox(this, "Dagen kod", sDagenKod, "", HorizontalAlignment.Left, 130);
-                if (sNyttUpp == "" || d != double.Parse(sNyttUpp))
-                {
-                    UserMessage.ShowWarning("Fel kod angiven!");
-                    return;
-                }
-                int _SeClaimmessageID = int.Parse(drv["SeClaimMessageID"].ToString());
-                string newvalue = "";
-                frmChangeValue fs = new frmChangeValue("Ändra claim ID", "Ange nytt värde för claim ID:");
-                if (fs.ShowDialog(this, ref newvalue) == DialogResult.OK)
-                {
-                    if (_uiTVR2008Dental.UpdateClaimIDBySeClaimMessageID(_SeClaimmessageID, newvalue))
-                    {
-                        drv["ClaimID"] = newvalue;
-                        drv.EndEdit();
-                    }
-                }
-            }
-            catch (Exception ex) { UserMessage.ShowError(ex.Message); }
-        }
-        private void mnuGetClaimID_Click(object sender, EventArgs e)
-        {
-            if (gridTVRRows.CurrentCell == null) return;
-            try
-            {
-                OpusGlobal g = OpusGlobal.Instance();
-                DataRowView drv = (DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
-                Guid requestID = new Guid(drv["RequestID"].ToString());
-                int activeActorID = ((Actor)g.ActiveBusiness).ActorID;
-                string orgNo = ((MainActor)g.ActiveBusiness).OrgNo;
-                string clinicNo = (g.ActiveBusiness).ClinicNo;
-                if (g.App.FKServiceVersion == FKServiceVersion.Gruppl5)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V2(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl7)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V3(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl10)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V4(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl13)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V5(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl16)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V6(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl19)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V7(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl22)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V8(activeActorID, clinicNo, requestID);
-                }
-                fillFormData();
-
-                FillPaymentList();
-                checkActiveBusiness();
-
-            }
-            catch (Exception ex)
-            {
-                UserMessage.ShowError(ex.Message);
-            }
-        }
-
-        private void mnuEditNotes_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                string sNotes = null;
-                string sLateReason = null;
-
-                //Klona ett dataset med bara journalen för denna patient.
-                DataSet dsPatientClaimMessage = _dsClaimMessage.Clone();
-
-                DataRow dr = ((DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem).Row;
-
-                //Importera raden med fx, SeClaimMessage.Notes.
-                dsPatientClaimMessage.Tables["SeClaimMessage"].ImportRow(dr);
-
-                frmEditTVRNotes fs = new frmEditTVRNotes(dsPatientClaimMessage);
-                if (fs.ShowDialog(ref sNotes, ref sLateReason) == DialogResult.OK)
-                {
-                    dr["Notes"] = sNotes;
-                    dr["LateReason"] = sLateReason;
-                    dr.AcceptChanges();
-                }
-            }
-            catch (Exception ex) { HandleError(ex); }
         }
 
         private void mnuCorrection_Click(object sender, EventArgs e)

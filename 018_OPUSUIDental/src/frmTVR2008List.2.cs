@@ -316,24 +316,24 @@ namespace OPUS.UI.Dental
                     // so the list never starts with a comma. For example, Approved alone gives
                     // "VB,VF,ORIGINALBILLFINAL" as their int values, and None plus Error gives
                     // "NONE,NB,NF,ERROR_".
-                    sStatuses = ((int)FKResponse.NONE).ToString();
+                    sStatuses = ((int)OPUS.Main.FKResponseResultType.NONE).ToString();
                     sCondition = ",";
                 }
                 if (chkStatusApproved.Checked)
                 {
-                    sStatuses += sCondition + ((int)FKResponse.VB).ToString() + "," + ((int)FKResponse.VF).ToString() + "," + ((int)FKResponse.ORIGINALBILLFINAL).ToString();
+                    sStatuses += sCondition + ((int)OPUS.Main.FKResponseResultType.VB).ToString() + "," + ((int)OPUS.Main.FKResponseResultType.VF).ToString() + "," + ((int)OPUS.Main.FKResponseResultType.ORIGINALBILLFINAL).ToString();
                     sCondition = ",";
                 }
                 if (chkStatusError.Checked)
                 {
-                    sStatuses += sCondition + ((int)FKResponse.NB).ToString() + "," + ((int)FKResponse.NF).ToString() + "," + ((int)FKResponse.ERROR_).ToString();
+                    sStatuses += sCondition + ((int)OPUS.Main.FKResponseResultType.NB).ToString() + "," + ((int)OPUS.Main.FKResponseResultType.NF).ToString() + "," + ((int)OPUS.Main.FKResponseResultType.ERROR_).ToString();
                     sCondition = ",";
                 }
                 if (chkStatusManualHandle.Checked)
                 {
                     // Manual handle is the last status group, so sCondition needs no update after
                     // it.
-                    sStatuses += sCondition + ((int)FKResponse.MANUALHANDLE).ToString();
+                    sStatuses += sCondition + ((int)OPUS.Main.FKResponseResultType.MANUALHANDLE).ToString();
                 }
             }
             // Handled works on its own, independent of the Active checkbox and its status boxes.

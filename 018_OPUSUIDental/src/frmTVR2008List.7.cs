@@ -11,7 +11,7 @@ using OPUS.Data.Main;
 using OPUS.WebService;
 using OPUS.General;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.ConfigurationManager;
+// stands nowhere: using OPUS.BusinessLogic.ConfigurationManager;
 using OPUS.BusinessLogic.DA;
 using OPUS.UI.General;
 using System.Diagnostics;
@@ -88,137 +88,11 @@ namespace OPUS.UI.Dental
 
         }
 
-        private void CheckUnsubmittedClaims()
-        {
-            string message = "";
-
-            int unsentPA;
-            int unsentClaims;
-            int unsentStatistical;
-            int unsentAfterCheck;
-            int stillWaitingFK;
-            int stillWaitingFKPA;
-            int stillWaitingAfterCheckFK;
-
-            GetAmountOfUnsubmittedClaims(out unsentPA, out unsentClaims, out unsentStatistical, out unsentAfterCheck, 
-                out stillWaitingFK, out stillWaitingFKPA, out stillWaitingAfterCheckFK);
-
-            if (unsentClaims > 0)
-                message += string.Format(Properties.Resources.frmTVR2008_Warning_NotSent + "\n", unsentClaims.ToString());
-            
-            if (unsentPA > 0)
-                message += string.Format(Properties.Resources.frmTVR2008_Warning_PreAssessment_NotSent + "\n", unsentPA.ToString());
-
-            if (unsentAfterCheck > 0)
-                message += string.Format("Det finns efterhandskontroll som inte är skickade ({0}). \n", unsentAfterCheck.ToString());
-
-            if (stillWaitingFK + stillWaitingFKPA + stillWaitingAfterCheckFK > 0)
-                message += string.Format("Det finns ärenden som är skickade till FK där bilaga/or fått felsvar ({0} EB, {1} FHP, {2} EHK). \n", stillWaitingFK.ToString(), stillWaitingFKPA.ToString(), stillWaitingAfterCheckFK.ToString());                
-
-            if (unsentStatistical > 0)
-                message += string.Format("Det finns statistik som inte är skickad ({0}). \n", unsentStatistical.ToString());
-
-            if (message != "")
-            {
-                message += Properties.Resources.frmTVR2008_Please_Send;
-
-                UserMessage.ShowWarning(this, message);
-            }
-        }
-
-        private void GetAmountOfUnsubmittedClaims(out int preAss, out int claim, out int stastisticalVisits, out int afterCheck,
-            out int fileErrorClaim, out int fileErrorPreAss, out int fileErrorAfterCheck)
-        {
-            if (_dsStatisticalVisits == null)
-            {
-                stastisticalVisits = 0;
-            }
-            else
-            {
-                IEnumerable<DataRow> unsentStatisticalVisists = _dsStatisticalVisits.Tables[0].Rows.Cast<DataRow>().Where(
-                    dr => (bool)dr["Submitted"] == false);
-                stastisticalVisits = unsentStatisticalVisists.Count();
-            }
-
-            if (_dsClaimMessage == null)
-            {
-                preAss = 0;
-                claim = 0;
-                afterCheck = 0;
-                fileErrorClaim = 0;
-                fileErrorPreAss = 0;
-                fileErrorAfterCheck = 0;
-                return;
-            }
-
-            IEnumerable<DataRow> preAssess = _dsClaimMessage.Tables["SeClaimMessage"].Rows.Cast<DataRow>().Where(
-                dr => ((dr["SubmittedDate"] == System.DBNull.Value) &&
-                       (dr["PreAssessmentClaimStatus"].ToString() == ((int)OpusDefines.ClaimMessage.PreAssessmentClaimStatus.PreAssessment).ToString())));
-
-            IEnumerable<DataRow> claimStatistics = _dsClaimMessage.Tables["SeClaimMessage"].Rows.Cast<DataRow>().Where(
-            dr => ((dr["SubmittedDate"] == System.DBNull.Value) &&
-                   ((dr["PreAssessmentClaimStatus"].ToString() == ((int)OpusDefines.ClaimMessage.PreAssessmentClaimStatus.Claim).ToString())) &&
-                   (dr["ClaimType"].ToString() != ((int)OpusDefines.ClaimMessage.ClaimType.AfterCheck).ToString())));
-
-            IEnumerable<DataRow> statisticalClaimStatistics = _dsClaimMessage.Tables["SeClaimMessage"].Rows.Cast<DataRow>().Where(
-                dr => ((dr["SubmittedDate"] == System.DBNull.Value) &&
-                       (dr["ClaimType"].ToString() == ((int)OpusDefines.ClaimMessage.ClaimType.AfterCheck).ToString())));
-
-            var claimStatisticsFileErrorClaim = from DataRow row in _dsClaimMessage.Tables["SeClaimMessage"].Rows
-                                                where row["FileItemStatus"].ToString() == ((int)OpusDefines.ClaimMessage.FileItemStatus.FileRowError).ToString()
-                                                && row["PreAssessmentClaimStatus"].ToString() == ((int)OpusDefines.ClaimMessage.PreAssessmentClaimStatus.Claim).ToString()
-                                                && row["ClaimType"].ToString() != ((int)OpusDefines.ClaimMessage.ClaimType.AfterCheck).ToString()
-                                                select row;
-
-            var claimStatisticsFileErrorPreAss = from DataRow row in _dsClaimMessage.Tables["SeClaimMessage"].Rows
-                                                 where ((row["FileItemStatus"].ToString() == ((int)OpusDefines.ClaimMessage.FileItemStatus.FileRowError).ToString()) &&
-                                                        (row["PreAssessmentClaimStatus"].ToString() == ((int)OpusDefines.ClaimMessage.PreAssessmentClaimStatus.PreAssessment).ToString()))
-                                                 select row;
-
-
-            var claimStatisticsFileErrorAfterCheck = from DataRow row in _dsClaimMessage.Tables["SeClaimMessage"].Rows
-                                                     where ((row["FileItemStatus"].ToString() == ((int)OpusDefines.ClaimMessage.FileItemStatus.FileRowError).ToString()) &&
-                                                        (row["ClaimType"].ToString() == ((int)OpusDefines.ClaimMessage.ClaimType.AfterCheck).ToString()))
-                                                     select row;
-
-            preAss = preAssess.Count();
-            claim = claimStatistics.Count();
-            afterCheck = statisticalClaimStatistics.Count();
-            fileErrorClaim = claimStatisticsFileErrorClaim.Count();
-            fileErrorPreAss = claimStatisticsFileErrorPreAss.Count();
-            fileErrorAfterCheck = claimStatisticsFileErrorAfterCheck.Count();
-        }
-
         private void frmTVR2008List_KeyDown(object sender, KeyEventArgs e)
         {
             if (e.KeyCode == Keys.F1)
             {
                 HelpActivator.ShowHelp(this, "126");
-            }
-        }
-
-        private void mnuAfterCheck_Opening(object sender, CancelEventArgs e)
-        {
-           mnuDeleteAfterCheck.Visible = false;
-            bool isTreated = (Int16)gridTVRRows.SelectedRows[0].Cells["Treated"].Value == (int)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
-            mnuMarkAsReady.Enabled = !isTreated;
-            mnuMarkAsNotReady.Enabled = isTreated;
-         
-            if((Control.ModifierKeys != Keys.None) && 
-               (Control.ModifierKeys == Keys.Control))
-            {
-               mnuDeleteAfterCheck.Visible = true;
-
-               DentalController ctrl = new DentalController();
-               int SeClaimMessageID = int.Parse(gridTVRRows.SelectedRows[0].Cells["SeClaimMessageID"].Value.ToString());
-               if(ctrl.SeClaimMessageHasJournalRow(SeClaimMessageID))
-               {
-                  mnuDeleteAfterCheck.Enabled = false;
-               }
-               else
-               {
-                  mnuDeleteAfterCheck.Enabled = true;
-               }
             }
         }
 
@@ -257,46 +131,6 @@ namespace OPUS.UI.Dental
             }
         }
 
-        private void mnuMarkAsReady_Click(object sender, EventArgs e)
-        {
-          if (rbnAfterCheck.Checked || rbnPAClaim.Checked)
-          {
-              gridTVRRows.SelectedRows[0].Cells["Treated"].Value = (short)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
-
-              DataRowView drvSelected = (DataRowView) gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
-              drvSelected.BeginEdit();
-              drvSelected["Treated"] = (short)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
-              drvSelected.EndEdit();
-
-              DentalWebService dentalService = new DentalWebService();
-              dentalService.updateSeClaimMessage(_dsClaimMessage, false);
-              drvSelected.Row.AcceptChanges(); 
-          }
-          else
-          {
-              gridTVRRows.SelectedRows[0].Cells["FKResponse"].Value = (short)OpusDefines.ClaimMessage.FKResponse.OK;
-          }
-        }
-
-        private void mnuMarkAsNotReady_Click(object sender, EventArgs e)
-        {
-          if (rbnAfterCheck.Checked || rbnPAClaim.Checked)
-          {
-              DataRowView drvSelected = (DataRowView) gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
-              drvSelected["Treated"] = (short)OpusDefines.ClaimMessage.AfterCheckResponse.SendError;
-              drvSelected.EndEdit();
-
-              DentalWebService dentalService = new DentalWebService();
-              dentalService.updateSeClaimMessage(_dsClaimMessage, false);
-              drvSelected.Row.AcceptChanges(); 
-          }
-          else
-          {
-              gridTVRRows.SelectedRows[0].Cells["FKResponse"].Value = (short)OpusDefines.ClaimMessage.FKResponse.Waiting;
-          }
-
-        }
-
         /// <summary>
         /// CloseFKFileAttachment, uppdatering av listan
        /// </summary>
@@ -332,60 +166,11 @@ namespace OPUS.UI.Dental
             }
         }
 
-        private void gridStatisticalVisits_CellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
-        {
-            if (e.ColumnIndex < 0)
-            {
-                return;
-            }
-
-            if (gridStatisticalVisits.Columns[e.ColumnIndex].Name.ToLower() == "fkresponse")
-            {
-                if (Convert.ToInt32(gridStatisticalVisits["fkResponse", e.RowIndex].Value) != (int)OpusDefines.ClaimMessage.FKResponse.OK)
-                {
-                    e.Value = "-";
-                }
-
-                if (Convert.ToInt32(gridStatisticalVisits["fkResponse", e.RowIndex].Value) == (int)OpusDefines.ClaimMessage.FKResponse.OK)
-                {
-                    e.Value = "OK";
-                }
-            }
-        }
-
-        private void submitStatisticalVisits()
-        {
-            //startup
-            DataView dvStatisticalVisits = (DataView)gridStatisticalVisits.DataSource;
-            dvStatisticalVisits.RowFilter = "Submitted = False";
-            PerformanceLogger.Instance.LogPerformance("Send to SIO", "Start", "submitStatisticalVisits");
-            _uiTVR2008Dental.SubmitStatisticalVisits(dvStatisticalVisits);
-
-            //display results
-            PerformanceLogger.Instance.LogPerformance("Display results", "Start", "submitStatisticalVisits");
-            fillFormDataStatisticalVisit(_clinicNo);
-
-        }
-
         private void btnDeleteSubmittedStatisticalVisits_Click(object sender, EventArgs e)
         {
             _uiTVR2008Dental.SetSubmittedStatisticalVisitAsDeleted();
 
             fillFormDataStatisticalVisit(_clinicNo);
-        }
-
-        private void btnSubmitStatisticalVisits_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                PerformanceLogger.Instance.FeatureStarted("Submit county statistics", "btnSubmitStatisticalVisits_Click");
-                submitStatisticalVisits();
-                PerformanceLogger.Instance.FeatureEnded("btnSubmitStatisticalVisits_Click");
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);                
-            }
         }
 
         private void btnCreateStatisticalVisits_Click(object sender, EventArgs e)
@@ -506,32 +291,6 @@ namespace OPUS.UI.Dental
                 gridStatisticalVisits.Rows[e.RowIndex].Selected = true;
                 //Set the context menu that appears for this row
                 e.ContextMenuStrip = mnuStatisticalVisit;
-            }
-        }
-
-        private void mnuPreAssessment_Opening(object sender, CancelEventArgs e)
-        {
-            try
-            {
-               bool isTretaed = (Int16)gridTVRRows.SelectedRows[0].Cells["Treated"].Value == (int)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
-               mnuPreAssesmentMarkAsFinished.Enabled = !isTretaed;
-               mnuPreAssesmentMarkAsNotFinished.Enabled = isTretaed;
-               mnuDeletePreAssessment.Visible = false;
-               if (Control.ModifierKeys == Keys.None) return;
-               if (Control.ModifierKeys != Keys.Control) return;
-                 
-               mnuDeletePreAssessment.Visible = true;
-               DentalController ctrl = new DentalController();
-               int SeClaimMessageID = int.Parse(gridTVRRows.SelectedRows[0].Cells["SeClaimMessageID"].Value.ToString());
-               mnuDeletePreAssessment.Enabled = !ctrl.SeClaimMessageHasJournalRow(SeClaimMessageID);
-               
-
-            }
-            catch (Exception eee)
-            {
-                UserMessage.ShowError(this, "An error occured when opening the configuring the Pre-assessment context menu." +
-                    "The reported erorr is:  \r\n" + eee.Message);
- 
             }
         }
 

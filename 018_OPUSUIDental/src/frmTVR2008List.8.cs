@@ -159,7 +159,6 @@ namespace OPUS.UI.Dental
             this.gridTVRRows.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect;
             this.gridTVRRows.Size = new System.Drawing.Size(970, 265);
             this.gridTVRRows.TabIndex = 2;
-            this.gridTVRRows.CellFormatting += new System.Windows.Forms.DataGridViewCellFormattingEventHandler(this.gridTVRRows_CellFormatting);
             this.gridTVRRows.RowContextMenuStripNeeded += new System.Windows.Forms.DataGridViewRowContextMenuStripNeededEventHandler(this.gridTVRRows_RowContextMenuStripNeeded);
             this.gridTVRRows.DoubleClick += new System.EventHandler(this.gridTVRRows_DoubleClick);
             // 
@@ -189,7 +188,6 @@ namespace OPUS.UI.Dental
             this.toolTip.SetToolTip(this.btnGetMessage, "Uppdatera status på ersättningsbegäran och kontrollera om du mottagit någon betalningsfil från Försäkringskassan");
             this.btnGetMessage.UseCompatibleTextRendering = true;
             this.btnGetMessage.UseVisualStyleBackColor = false;
-            this.btnGetMessage.Click += new System.EventHandler(this.btnGetMessage_Click);
             // 
             // gridPayments
             // 
@@ -263,7 +261,6 @@ namespace OPUS.UI.Dental
             this.btnHandlePayment.TabIndex = 5;
             this.btnHandlePayment.Text = "Hantera betalning";
             this.btnHandlePayment.UseVisualStyleBackColor = false;
-            this.btnHandlePayment.Click += new System.EventHandler(this.btnHandlePayment_Click);
             // 
             // grpPayments
             // 
@@ -288,7 +285,6 @@ namespace OPUS.UI.Dental
             this.cmdSubmitAll.TabIndex = 10;
             this.cmdSubmitAll.Text = "Skicka alla";
             this.cmdSubmitAll.UseVisualStyleBackColor = false;
-            this.cmdSubmitAll.Click += new System.EventHandler(this.cmdSubmitAll_Click);
             // 
             // cmdSubmitYesterday
             // 
@@ -302,7 +298,6 @@ namespace OPUS.UI.Dental
             this.cmdSubmitYesterday.Text = "Skicka alla tom igår";
             this.cmdSubmitYesterday.UseVisualStyleBackColor = false;
             this.cmdSubmitYesterday.Visible = false;
-            this.cmdSubmitYesterday.Click += new System.EventHandler(this.cmdSubmitYesterday_Click);
             // 
             // label1
             // 
@@ -430,7 +425,6 @@ namespace OPUS.UI.Dental
             this.mnuChangeTVRStatus.Name = "mnuChangeTVRStatus";
             this.mnuChangeTVRStatus.Size = new System.Drawing.Size(359, 22);
             this.mnuChangeTVRStatus.Text = "Markera som ej skickad";
-            this.mnuChangeTVRStatus.Click += new System.EventHandler(this.mnuChangeTVRStatus_Click);
             // 
             // mnuStatusExistingPaymentSpec
             // 
@@ -453,14 +447,12 @@ namespace OPUS.UI.Dental
             this.mnuRollbackItem.Name = "mnuRollbackItem";
             this.mnuRollbackItem.Size = new System.Drawing.Size(359, 22);
             this.mnuRollbackItem.Text = "Ej godkänd av FK (återför)";
-            this.mnuRollbackItem.Click += new System.EventHandler(this.mnuRollbackItem_Click);
             // 
             // mnuSetClaimID
             // 
             this.mnuSetClaimID.Name = "mnuSetClaimID";
             this.mnuSetClaimID.Size = new System.Drawing.Size(359, 22);
             this.mnuSetClaimID.Text = "Ändra claim ID";
-            this.mnuSetClaimID.Click += new System.EventHandler(this.mnuSetClaimID_Click);
             // 
             // mnuGetClaimID
             // 
@@ -468,7 +460,6 @@ namespace OPUS.UI.Dental
             this.mnuGetClaimID.Size = new System.Drawing.Size(359, 22);
             this.mnuGetClaimID.Text = "Sök efter svar från FK";
             this.mnuGetClaimID.Visible = false;
-            this.mnuGetClaimID.Click += new System.EventHandler(this.mnuGetClaimID_Click);
             // 
             // mnuReset
             // 
@@ -490,7 +481,6 @@ namespace OPUS.UI.Dental
             this.mnuEditNotes.Name = "mnuEditNotes";
             this.mnuEditNotes.Size = new System.Drawing.Size(359, 22);
             this.mnuEditNotes.Text = "Redigera noteringar";
-            this.mnuEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
             // 
             // mnuCorrection
             // 
@@ -511,7 +501,6 @@ namespace OPUS.UI.Dental
             this.mnuEditNotesAfterCheck.Name = "mnuEditNotesAfterCheck";
             this.mnuEditNotesAfterCheck.Size = new System.Drawing.Size(202, 22);
             this.mnuEditNotesAfterCheck.Text = "Redigera noteringar";
-            this.mnuEditNotesAfterCheck.Click += new System.EventHandler(this.mnuEditNotes_Click);
             // 
             // btnHandleInvoice
             // 
@@ -714,7 +703,6 @@ namespace OPUS.UI.Dental
             this.mnuDeleteAfterCheck});
             this.mnuAfterCheck.Name = "mnuAfterCheck";
             this.mnuAfterCheck.Size = new System.Drawing.Size(203, 158);
-            this.mnuAfterCheck.Opening += new System.ComponentModel.CancelEventHandler(this.mnuAfterCheck_Opening);
             // 
             // mnuOpenAfterCheck
             // 
@@ -735,14 +723,12 @@ namespace OPUS.UI.Dental
             this.mnuMarkAsReady.Name = "mnuMarkAsReady";
             this.mnuMarkAsReady.Size = new System.Drawing.Size(202, 22);
             this.mnuMarkAsReady.Text = "Markera som avslutad";
-            this.mnuMarkAsReady.Click += new System.EventHandler(this.mnuMarkAsReady_Click);
             // 
             // mnuMarkAsNotReady
             // 
             this.mnuMarkAsNotReady.Name = "mnuMarkAsNotReady";
             this.mnuMarkAsNotReady.Size = new System.Drawing.Size(202, 22);
             this.mnuMarkAsNotReady.Text = "Markera som ej avslutad";
-            this.mnuMarkAsNotReady.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
             // 
             // mnuDeleteAfterCheck
             // 
@@ -793,7 +779,6 @@ namespace OPUS.UI.Dental
             this.gridStatisticalVisits.Size = new System.Drawing.Size(970, 265);
             this.gridStatisticalVisits.TabIndex = 36;
             this.gridStatisticalVisits.Visible = false;
-            this.gridStatisticalVisits.CellFormatting += new System.Windows.Forms.DataGridViewCellFormattingEventHandler(this.gridStatisticalVisits_CellFormatting);
             this.gridStatisticalVisits.RowContextMenuStripNeeded += new System.Windows.Forms.DataGridViewRowContextMenuStripNeededEventHandler(this.gridStatisticalVisits_RowContextMenuStripNeeded);
             // 
             // btnDeleteSubmittedStatisticalVisits
@@ -822,7 +807,6 @@ namespace OPUS.UI.Dental
             this.btnSubmitStatisticalVisits.Text = "Skicka LT-statistik";
             this.btnSubmitStatisticalVisits.UseVisualStyleBackColor = false;
             this.btnSubmitStatisticalVisits.Visible = false;
-            this.btnSubmitStatisticalVisits.Click += new System.EventHandler(this.btnSubmitStatisticalVisits_Click);
             // 
             // btnCreateStatisticalVisits
             // 
@@ -874,7 +858,6 @@ namespace OPUS.UI.Dental
             this.mnuDeletePreAssessment});
             this.mnuPreAssessment.Name = "mnuAfterCheck";
             this.mnuPreAssessment.Size = new System.Drawing.Size(209, 202);
-            this.mnuPreAssessment.Opening += new System.ComponentModel.CancelEventHandler(this.mnuPreAssessment_Opening);
             // 
             // mnuSelectPatientPreAssement
             // 
@@ -895,35 +878,30 @@ namespace OPUS.UI.Dental
             this.mnuMarkPreassessmentAsNotSent.Name = "mnuMarkPreassessmentAsNotSent";
             this.mnuMarkPreassessmentAsNotSent.Size = new System.Drawing.Size(208, 22);
             this.mnuMarkPreassessmentAsNotSent.Text = "Markera som inte skickad";
-            this.mnuMarkPreassessmentAsNotSent.Click += new System.EventHandler(this.mnuChangeTVRStatus_Click);
             // 
             // mnuPreAssesmentMarkAsFinished
             // 
             this.mnuPreAssesmentMarkAsFinished.Name = "mnuPreAssesmentMarkAsFinished";
             this.mnuPreAssesmentMarkAsFinished.Size = new System.Drawing.Size(208, 22);
             this.mnuPreAssesmentMarkAsFinished.Text = "Markera som avslutad";
-            this.mnuPreAssesmentMarkAsFinished.Click += new System.EventHandler(this.mnuMarkAsReady_Click);
             // 
             // mnuPreAssesmentMarkAsNotFinished
             // 
             this.mnuPreAssesmentMarkAsNotFinished.Name = "mnuPreAssesmentMarkAsNotFinished";
             this.mnuPreAssesmentMarkAsNotFinished.Size = new System.Drawing.Size(208, 22);
             this.mnuPreAssesmentMarkAsNotFinished.Text = "Markera som ej avslutad";
-            this.mnuPreAssesmentMarkAsNotFinished.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
             // 
             // mnuPreAssementEditNotes
             // 
             this.mnuPreAssementEditNotes.Name = "mnuPreAssementEditNotes";
             this.mnuPreAssementEditNotes.Size = new System.Drawing.Size(208, 22);
             this.mnuPreAssementEditNotes.Text = "Redigera noteringar";
-            this.mnuPreAssementEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
             // 
             // mnuCheckPreAssessmentResponse
             // 
             this.mnuCheckPreAssessmentResponse.Name = "mnuCheckPreAssessmentResponse";
             this.mnuCheckPreAssessmentResponse.Size = new System.Drawing.Size(208, 22);
             this.mnuCheckPreAssessmentResponse.Text = "Sök efter svar från FK";
-            this.mnuCheckPreAssessmentResponse.Click += new System.EventHandler(this.mnuGetClaimID_Click);
             // 
             // mnuDeletePreAssessment
             // 

@@ -772,6 +772,9 @@ namespace OPUS.Main
         ALL = None,
         // 007's frmSnomedToothHealthStatus sets _hasAccessToExtendedStatistics from Dental: the extended-statistics module
         // entity 070 registers (Module_ExtendedStatistics, "Able to use extended statistics", Application_Yes) under another name.
-        Dental = Module_ExtendedStatistics
+        Dental = Module_ExtendedStatistics,
+        // 018's frmTVR2008List ties its submit buttons and claim-ID menu to TVR2008Message (and shows the
+        // FK list only with its write right); no seed or upgrade step registers it: new.
+        TVR2008Message = 1421
     }
 }

@@ -37,7 +37,11 @@ namespace OPUS.Main
         // claim with a pre-assessment status; frmPaymentSpecification: V1); frmTVR2008 keeps its default layout for them
         View = 19,
         ViewCorrected = 20,
-        V1 = 21
+        V1 = 21,
+        // The modes 018's frmTVR2008List opens a stored claim in: a correction case (the correction mode) and a
+        // claim without pre-assessment (the view mode frmSeFKPatientActor opens such a claim in)
+        TreatmentCorrection = Correction,
+        DeliveredReceived = View
     }
 
     /// <summary>
@@ -51,7 +55,19 @@ namespace OPUS.Main
         None = -1,
         OK = 1,
         OK_AlreadyInvoiced = 2,
-        OK_MissingPaymentSpec = 3
+        OK_MissingPaymentSpec = 3,
+        // The names 018's frmTVR2008List uses: its menus set -2 (existing payment specification) and -3 (missing);
+        // the invoice run handles -3 rows "setting the flag to 3" (AlreadyHandledNoTwice) and -2 rows to 2
+        // (AlreadyHandledNo); the grid shows KN/MN for the open ones, KJ/MJ for the handled ones and J for a handled
+        // claim (Created, TotalTreated as a payment specification marks it)
+        ArchiveKeep = AlreadyInvoiced,
+        ArchiveRemove = MissingPaymentSpec,
+        ArcivedJ = OK_AlreadyInvoiced,
+        ArcivedDelete = OK_MissingPaymentSpec,
+        AlreadyHandledNo = OK_AlreadyInvoiced,
+        AlreadyHandledNoTwice = OK_MissingPaymentSpec,
+        Created = OK,
+        TotalTreated = OK
     }
 
     /// <summary>
@@ -115,7 +131,26 @@ namespace OPUS.Main
         // new: frmTVR2008 shows a "d" row as sent ("Skickad") while the claim's result is Sent, and treats
         // AcceptedWithSuspicion as an accepted answer; neither stands here
         Sent = 10,
-        AcceptedWithSuspicion = 11
+        AcceptedWithSuspicion = 11,
+        // The names 018's frmTVR2008List gives the claim's FKResponse column (022 writes this type there). Its
+        // cell formatting: OK for Success, DELVIS for PartialApproval, FEL for Refused/InternalError, and for
+        // DifferencesFound the status-L text it also shows for 9. Its status filter: NONE unanswered, the approved
+        // box VB/VF/ORIGINALBILLFINAL = the OK results (OK, OKByManual, PartOfSubscription), the error box
+        // NB/NF/ERROR_ = the three error results the facade writes (NotOk, FKInternalError, TechnicalError),
+        // MANUALHANDLE manual handling.
+        Success = OK,
+        PartialApproval = PartiallyApproved,
+        Refused = NotOk,
+        InternalError = FKInternalError,
+        DifferencesFound = StatusLDeclinedDueToLateSubmission,
+        NONE = None,
+        VB = OK,
+        VF = OKByManual,
+        ORIGINALBILLFINAL = PartOfSubscription,
+        NB = NotOk,
+        NF = FKInternalError,
+        ERROR_ = TechnicalError,
+        MANUALHANDLE = ManualHandling
     }
 
     public enum FKRfrStatus

@@ -10,7 +10,11 @@ namespace OPUS.Main
         Correction2 = 2,
         Correction3 = 4,
         // 018's frmPaymentSpecification shows the third correction ("Korr. 3") under this name.
-        Correction10 = Correction3
+        Correction10 = Correction3,
+        // 018's frmTVR2008List shows the first, second and third correction under these names.
+        First = Correction1,
+        Second = Correction2,
+        Third = Correction3
     }
 
     public enum SeClaimMessageType
@@ -21,7 +25,10 @@ namespace OPUS.Main
         ReverseClaim = 3,
         Reversed = 4,
         AfterCheck = 5,
-        ClaimSTB = 6
+        ClaimSTB = 6,
+        // 018's frmTVR2008List: the correction case, and the STB pre-assessment (its grid shows ClaimType 6 as "STB")
+        CorrectionTreatment = CorrectionCase,
+        PreAssessmentClaimSTB = ClaimSTB
     }
 
     /// <summary>

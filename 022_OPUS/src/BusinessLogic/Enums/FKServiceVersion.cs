@@ -52,6 +52,30 @@ namespace OPUS.BusinessLogic.Enums
         FKServiceVersionFi4250 = VersionFKInterface2b_2,
         FKServiceVersionFi610 = VersionFKInterface2b_3,
         FKServiceVersionFi74 = VersionFKInterface2b_5,
-        FKServiceVersionFi80 = VersionFKInterface2b_8
+        FKServiceVersionFi80 = VersionFKInterface2b_8,
+        // The names of 018's frmTVR2008List pieces, each dispatching to _V2 .. _V8 as the names above: release
+        // months (FillPaymentList, updateFromFK), response groups (mnuGetClaimID_Click) and interface releases
+        // (the status change's TandenGetMessage/updateSeClaimMessage)
+        Jan2016 = VersionFKInterface2ab_1,
+        Mar2016 = VersionFKInterface2ab_2,
+        Jan2018 = VersionFKInterface2b_1,
+        Jan2021 = VersionFKInterface2b_2,
+        Apr2024 = VersionFKInterface2b_3,
+        ProgramDentalTrainingV2 = VersionFKInterface2b_5,
+        ProgramDentalTrainingV3 = VersionFKInterface2b_8,
+        Gruppl5 = VersionFKInterface2ab_1,
+        Gruppl7 = VersionFKInterface2ab_2,
+        Gruppl10 = VersionFKInterface2b_1,
+        Gruppl13 = VersionFKInterface2b_2,
+        Gruppl16 = VersionFKInterface2b_3,
+        Gruppl19 = VersionFKInterface2b_5,
+        Gruppl22 = VersionFKInterface2b_8,
+        Version4_5_116 = VersionFKInterface2ab_1,
+        Version4_6 = VersionFKInterface2ab_2,
+        Version4_7 = VersionFKInterface2b_1,
+        Version4_8 = VersionFKInterface2b_2,
+        Version4_9 = VersionFKInterface2b_3,
+        Version5_0 = VersionFKInterface2b_5,
+        Version6_0 = VersionFKInterface2b_8
     }
 }

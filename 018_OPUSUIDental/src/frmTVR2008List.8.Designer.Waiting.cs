@@ -1,0 +1,55 @@
+// Designer statements that wire handlers which wait in frmTVR2008List.Waiting.cs (left out): moved unchanged out of
+// frmTVR2008List.8.cs InitializeComponent; each goes back to its place as its handler joins. Left out of the build.
+namespace OPUS.UI.Dental
+{
+    partial class frmTVR2008List
+    {
+        private void WaitingHandlers_frmTVR2008List_8_cs()
+        {
+            // frmTVR2008List.8.cs line 162
+            this.gridTVRRows.CellFormatting += new System.Windows.Forms.DataGridViewCellFormattingEventHandler(this.gridTVRRows_CellFormatting);
+            // frmTVR2008List.8.cs line 192
+            this.btnGetMessage.Click += new System.EventHandler(this.btnGetMessage_Click);
+            // frmTVR2008List.8.cs line 266
+            this.btnHandlePayment.Click += new System.EventHandler(this.btnHandlePayment_Click);
+            // frmTVR2008List.8.cs line 291
+            this.cmdSubmitAll.Click += new System.EventHandler(this.cmdSubmitAll_Click);
+            // frmTVR2008List.8.cs line 305
+            this.cmdSubmitYesterday.Click += new System.EventHandler(this.cmdSubmitYesterday_Click);
+            // frmTVR2008List.8.cs line 433
+            this.mnuChangeTVRStatus.Click += new System.EventHandler(this.mnuChangeTVRStatus_Click);
+            // frmTVR2008List.8.cs line 456
+            this.mnuRollbackItem.Click += new System.EventHandler(this.mnuRollbackItem_Click);
+            // frmTVR2008List.8.cs line 463
+            this.mnuSetClaimID.Click += new System.EventHandler(this.mnuSetClaimID_Click);
+            // frmTVR2008List.8.cs line 471
+            this.mnuGetClaimID.Click += new System.EventHandler(this.mnuGetClaimID_Click);
+            // frmTVR2008List.8.cs line 493
+            this.mnuEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
+            // frmTVR2008List.8.cs line 514
+            this.mnuEditNotesAfterCheck.Click += new System.EventHandler(this.mnuEditNotes_Click);
+            // frmTVR2008List.8.cs line 717
+            this.mnuAfterCheck.Opening += new System.ComponentModel.CancelEventHandler(this.mnuAfterCheck_Opening);
+            // frmTVR2008List.8.cs line 738
+            this.mnuMarkAsReady.Click += new System.EventHandler(this.mnuMarkAsReady_Click);
+            // frmTVR2008List.8.cs line 745
+            this.mnuMarkAsNotReady.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
+            // frmTVR2008List.8.cs line 796
+            this.gridStatisticalVisits.CellFormatting += new System.Windows.Forms.DataGridViewCellFormattingEventHandler(this.gridStatisticalVisits_CellFormatting);
+            // frmTVR2008List.8.cs line 825
+            this.btnSubmitStatisticalVisits.Click += new System.EventHandler(this.btnSubmitStatisticalVisits_Click);
+            // frmTVR2008List.8.cs line 877
+            this.mnuPreAssessment.Opening += new System.ComponentModel.CancelEventHandler(this.mnuPreAssessment_Opening);
+            // frmTVR2008List.8.cs line 898
+            this.mnuMarkPreassessmentAsNotSent.Click += new System.EventHandler(this.mnuChangeTVRStatus_Click);
+            // frmTVR2008List.8.cs line 905
+            this.mnuPreAssesmentMarkAsFinished.Click += new System.EventHandler(this.mnuMarkAsReady_Click);
+            // frmTVR2008List.8.cs line 912
+            this.mnuPreAssesmentMarkAsNotFinished.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
+            // frmTVR2008List.8.cs line 919
+            this.mnuPreAssementEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
+            // frmTVR2008List.8.cs line 926
+            this.mnuCheckPreAssessmentResponse.Click += new System.EventHandler(this.mnuGetClaimID_Click);
+        }
+    }
+}
