@@ -34,8 +34,6 @@ namespace OPUS.UI.Dental
             this.mnuMarkAsReady.Click += new System.EventHandler(this.mnuMarkAsReady_Click);
             // frmTVR2008List.8.cs line 745
             this.mnuMarkAsNotReady.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
-            // frmTVR2008List.8.cs line 796
-            this.gridStatisticalVisits.CellFormatting += new System.Windows.Forms.DataGridViewCellFormattingEventHandler(this.gridStatisticalVisits_CellFormatting);
             // frmTVR2008List.8.cs line 825
             this.btnSubmitStatisticalVisits.Click += new System.EventHandler(this.btnSubmitStatisticalVisits_Click);
             // frmTVR2008List.8.cs line 877

@@ -779,6 +779,7 @@ namespace OPUS.UI.Dental
             this.gridStatisticalVisits.Size = new System.Drawing.Size(970, 265);
             this.gridStatisticalVisits.TabIndex = 36;
             this.gridStatisticalVisits.Visible = false;
+            this.gridStatisticalVisits.CellFormatting += new System.Windows.Forms.DataGridViewCellFormattingEventHandler(this.gridStatisticalVisits_CellFormatting);
             this.gridStatisticalVisits.RowContextMenuStripNeeded += new System.Windows.Forms.DataGridViewRowContextMenuStripNeededEventHandler(this.gridStatisticalVisits_RowContextMenuStripNeeded);
             // 
             // btnDeleteSubmittedStatisticalVisits

@@ -840,71 +840,7 @@ namespace OPUS.UI.Dental
 			}
 		}
 
-        // from frmTVR2008List.7.cs: CS0103 The name 'OpusDefines' does not exist in the current context
-        private void GetAmountOfUnsubmittedClaims(out int preAss, out int claim, out int stastisticalVisits, out int afterCheck,
-            out int fileErrorClaim, out int fileErrorPreAss, out int fileErrorAfterCheck)
-        {
-            if (_dsStatisticalVisits == null)
-            {
-                stastisticalVisits = 0;
-            }
-            else
-            {
-                IEnumerable<DataRow> unsentStatisticalVisists = _dsStatisticalVisits.Tables[0].Rows.Cast<DataRow>().Where(
-                    dr => (bool)dr["Submitted"] == false);
-                stastisticalVisits = unsentStatisticalVisists.Count();
-            }
-
-            if (_dsClaimMessage == null)
-            {
-                preAss = 0;
-                claim = 0;
-                afterCheck = 0;
-                fileErrorClaim = 0;
-                fileErrorPreAss = 0;
-                fileErrorAfterCheck = 0;
-                return;
-            }
-
-            IEnumerable<DataRow> preAssess = _dsClaimMessage.Tables["SeClaimMessage"].Rows.Cast<DataRow>().Where(
-                dr => ((dr["SubmittedDate"] == System.DBNull.Value) &&
-                       (dr["PreAssessmentClaimStatus"].ToString() == ((int)OpusDefines.ClaimMessage.PreAssessmentClaimStatus.PreAssessment).ToString())));
-
-            IEnumerable<DataRow> claimStatistics = _dsClaimMessage.Tables["SeClaimMessage"].Rows.Cast<DataRow>().Where(
-            dr => ((dr["SubmittedDate"] == System.DBNull.Value) &&
-                   ((dr["PreAssessmentClaimStatus"].ToString() == ((int)OpusDefines.ClaimMessage.PreAssessmentClaimStatus.Claim).ToString())) &&
-                   (dr["ClaimType"].ToString() != ((int)OpusDefines.ClaimMessage.ClaimType.AfterCheck).ToString())));
-
-            IEnumerable<DataRow> statisticalClaimStatistics = _dsClaimMessage.Tables["SeClaimMessage"].Rows.Cast<DataRow>().Where(
-                dr => ((dr["SubmittedDate"] == System.DBNull.Value) &&
-                       (dr["ClaimType"].ToString() == ((int)OpusDefines.ClaimMessage.ClaimType.AfterCheck).ToString())));
-
-            var claimStatisticsFileErrorClaim = from DataRow row in _dsClaimMessage.Tables["SeClaimMessage"].Rows
-                                                where row["FileItemStatus"].ToString() == ((int)OpusDefines.ClaimMessage.FileItemStatus.FileRowError).ToString()
-                                                && row["PreAssessmentClaimStatus"].ToString() == ((int)OpusDefines.ClaimMessage.PreAssessmentClaimStatus.Claim).ToString()
-                                                && row["ClaimType"].ToString() != ((int)OpusDefines.ClaimMessage.ClaimType.AfterCheck).ToString()
-                                                select row;
-
-            var claimStatisticsFileErrorPreAss = from DataRow row in _dsClaimMessage.Tables["SeClaimMessage"].Rows
-                                                 where ((row["FileItemStatus"].ToString() == ((int)OpusDefines.ClaimMessage.FileItemStatus.FileRowError).ToString()) &&
-                                                        (row["PreAssessmentClaimStatus"].ToString() == ((int)OpusDefines.ClaimMessage.PreAssessmentClaimStatus.PreAssessment).ToString()))
-                                                 select row;
-
-
-            var claimStatisticsFileErrorAfterCheck = from DataRow row in _dsClaimMessage.Tables["SeClaimMessage"].Rows
-                                                     where ((row["FileItemStatus"].ToString() == ((int)OpusDefines.ClaimMessage.FileItemStatus.FileRowError).ToString()) &&
-                                                        (row["ClaimType"].ToString() == ((int)OpusDefines.ClaimMessage.ClaimType.AfterCheck).ToString()))
-                                                     select row;
-
-            preAss = preAssess.Count();
-            claim = claimStatistics.Count();
-            afterCheck = statisticalClaimStatistics.Count();
-            fileErrorClaim = claimStatisticsFileErrorClaim.Count();
-            fileErrorPreAss = claimStatisticsFileErrorPreAss.Count();
-            fileErrorAfterCheck = claimStatisticsFileErrorAfterCheck.Count();
-        }
-
-        // from frmTVR2008List.7.cs: CS0103 The name 'OpusDefines' does not exist in the current context
+        // from frmTVR2008List.7.cs: CS0117 'OpusDefines.ClaimMessage' does not contain a definition for 'AfterCheckResponse' (no value in the first commit)
         private void mnuAfterCheck_Opening(object sender, CancelEventArgs e)
         {
            mnuDeleteAfterCheck.Visible = false;
@@ -930,7 +866,7 @@ namespace OPUS.UI.Dental
             }
         }
 
-        // from frmTVR2008List.7.cs: CS0103 The name 'OpusDefines' does not exist in the current context
+        // from frmTVR2008List.7.cs: CS0117 'OpusDefines.ClaimMessage' does not contain a definition for 'AfterCheckResponse' (no value in the first commit)
         private void mnuMarkAsReady_Click(object sender, EventArgs e)
         {
           if (rbnAfterCheck.Checked || rbnPAClaim.Checked)
@@ -952,7 +888,7 @@ namespace OPUS.UI.Dental
           }
         }
 
-        // from frmTVR2008List.7.cs: CS0103 The name 'OpusDefines' does not exist in the current context
+        // from frmTVR2008List.7.cs: CS0117 'OpusDefines.ClaimMessage' does not contain a definition for 'AfterCheckResponse' (no value in the first commit)
         private void mnuMarkAsNotReady_Click(object sender, EventArgs e)
         {
           if (rbnAfterCheck.Checked || rbnPAClaim.Checked)
@@ -972,28 +908,6 @@ namespace OPUS.UI.Dental
 
         }
 
-        // from frmTVR2008List.7.cs: CS0103 The name 'OpusDefines' does not exist in the current context
-        private void gridStatisticalVisits_CellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
-        {
-            if (e.ColumnIndex < 0)
-            {
-                return;
-            }
-
-            if (gridStatisticalVisits.Columns[e.ColumnIndex].Name.ToLower() == "fkresponse")
-            {
-                if (Convert.ToInt32(gridStatisticalVisits["fkResponse", e.RowIndex].Value) != (int)OpusDefines.ClaimMessage.FKResponse.OK)
-                {
-                    e.Value = "-";
-                }
-
-                if (Convert.ToInt32(gridStatisticalVisits["fkResponse", e.RowIndex].Value) == (int)OpusDefines.ClaimMessage.FKResponse.OK)
-                {
-                    e.Value = "OK";
-                }
-            }
-        }
-
         // from frmTVR2008List.7.cs: CS1061 'UISeTVR2008' does not contain a definition for 'SubmitStatisticalVisits'
         private void submitStatisticalVisits()
         {
@@ -1009,7 +923,7 @@ namespace OPUS.UI.Dental
 
         }
 
-        // from frmTVR2008List.7.cs: CS0103 The name 'OpusDefines' does not exist in the current context
+        // from frmTVR2008List.7.cs: CS0117 'OpusDefines.ClaimMessage' does not contain a definition for 'AfterCheckResponse' (no value in the first commit)
         private void mnuPreAssessment_Opening(object sender, CancelEventArgs e)
         {
             try
@@ -1033,45 +947,6 @@ namespace OPUS.UI.Dental
                 UserMessage.ShowError(this, "An error occured when opening the configuring the Pre-assessment context menu." +
                     "The reported erorr is:  \r\n" + eee.Message);
  
-            }
-        }
-
-        // from frmTVR2008List.7.cs: CS0103 The name 'GetAmountOfUnsubmittedClaims' does not exist in the current context (waits here)
-        private void CheckUnsubmittedClaims()
-        {
-            string message = "";
-
-            int unsentPA;
-            int unsentClaims;
-            int unsentStatistical;
-            int unsentAfterCheck;
-            int stillWaitingFK;
-            int stillWaitingFKPA;
-            int stillWaitingAfterCheckFK;
-
-            GetAmountOfUnsubmittedClaims(out unsentPA, out unsentClaims, out unsentStatistical, out unsentAfterCheck, 
-                out stillWaitingFK, out stillWaitingFKPA, out stillWaitingAfterCheckFK);
-
-            if (unsentClaims > 0)
-                message += string.Format(Properties.Resources.frmTVR2008_Warning_NotSent + "\n", unsentClaims.ToString());
-            
-            if (unsentPA > 0)
-                message += string.Format(Properties.Resources.frmTVR2008_Warning_PreAssessment_NotSent + "\n", unsentPA.ToString());
-
-            if (unsentAfterCheck > 0)
-                message += string.Format("Det finns efterhandskontroll som inte är skickade ({0}). \n", unsentAfterCheck.ToString());
-
-            if (stillWaitingFK + stillWaitingFKPA + stillWaitingAfterCheckFK > 0)
-                message += string.Format("Det finns ärenden som är skickade till FK där bilaga/or fått felsvar ({0} EB, {1} FHP, {2} EHK). \n", stillWaitingFK.ToString(), stillWaitingFKPA.ToString(), stillWaitingAfterCheckFK.ToString());                
-
-            if (unsentStatistical > 0)
-                message += string.Format("Det finns statistik som inte är skickad ({0}). \n", unsentStatistical.ToString());
-
-            if (message != "")
-            {
-                message += Properties.Resources.frmTVR2008_Please_Send;
-
-                UserMessage.ShowWarning(this, message);
             }
         }
 

@@ -35,5 +35,39 @@ namespace UIDental.Tests
 
             Assert.Equal(new[] { true, false, false, false }, result);
         }
+
+        // On opening, the claim list warns of what is not sent yet: claims, pre-assessments, after-checks and county
+        // statistics without a submitted date, and sent cases whose attachments got an error answer from FK.
+        [Fact]
+        public void UnsubmittedClaimsAreCountedByKind()
+        {
+            DataSet claims = new DataSet();
+            DataTable messages = claims.Tables.Add("SeClaimMessage");
+            messages.Columns.Add("SubmittedDate", typeof(DateTime));
+            messages.Columns.Add("PreAssessmentClaimStatus", typeof(short));
+            messages.Columns.Add("ClaimType", typeof(short));
+            messages.Columns.Add("FileItemStatus", typeof(int));
+            messages.Rows.Add(DBNull.Value, (short)0, (short)1, 0);
+            messages.Rows.Add(DBNull.Value, (short)1, (short)1, 0);
+            messages.Rows.Add(DBNull.Value, (short)0, (short)5, 0);
+            messages.Rows.Add(new DateTime(2024, 3, 1), (short)0, (short)1, 1);
+            messages.Rows.Add(new DateTime(2024, 3, 1), (short)0, (short)1, 2);
+            DataSet visits = new DataSet();
+            DataTable visitRows = visits.Tables.Add("SeStatisticalVisit");
+            visitRows.Columns.Add("Submitted", typeof(bool));
+            visitRows.Rows.Add(false);
+            visitRows.Rows.Add(true);
+
+            object list = FormatterServices.GetUninitializedObject(typeof(frmTVR2008List));
+            GC.SuppressFinalize(list);
+            BindingFlags inner = BindingFlags.NonPublic | BindingFlags.Instance;
+            typeof(frmTVR2008List).GetField("_dsClaimMessage", inner).SetValue(list, claims);
+            typeof(frmTVR2008List).GetField("_dsStatisticalVisits", inner).SetValue(list, visits);
+            object[] counts = new object[7];
+            typeof(frmTVR2008List).GetMethod("GetAmountOfUnsubmittedClaims", inner).Invoke(list, counts);
+
+            // pre-assessments, claims, statistics, after-checks, file errors of claims, pre-assessments, after-checks
+            Assert.Equal(new object[] { 1, 1, 1, 1, 1, 0, 0 }, counts);
+        }
     }
 }

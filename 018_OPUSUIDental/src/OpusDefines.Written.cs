@@ -1,0 +1,35 @@
+// Written from its callers: frmTVR2008List compares SeClaimMessage's and SeStatisticalVisit's columns with these names; the
+// class stood nowhere. Only the names with a value in the first commit are here, each pointing at it: a claim has
+// PreAssessmentClaimStatus 0 and a pre-assessment not yet sent 1 (022's PreAssessmentClaimStatusType None/Saved; the
+// list's filter takes 0 for claims), the after-check is ClaimType 5 (SeClaimMessageType.AfterCheck; the list's filter),
+// a claim whose attachments got an error answer has FileItemStatus 1 (022's claim-list query: ErrorCode 1..999 gives 1),
+// and the FKResponse columns hold FKResponseResultType (OK = 1).
+namespace OPUS.UI.Dental
+{
+    internal static class OpusDefines
+    {
+        internal static class ClaimMessage
+        {
+            internal enum PreAssessmentClaimStatus
+            {
+                Claim = OPUS.Main.PreAssessmentClaimStatusType.None,
+                PreAssessment = OPUS.Main.PreAssessmentClaimStatusType.Saved
+            }
+
+            internal enum ClaimType
+            {
+                AfterCheck = OPUS.Main.SeClaimMessageType.AfterCheck
+            }
+
+            internal enum FileItemStatus
+            {
+                FileRowError = 1
+            }
+
+            internal enum FKResponse
+            {
+                OK = OPUS.Main.FKResponseResultType.OK
+            }
+        }
+    }
+}
