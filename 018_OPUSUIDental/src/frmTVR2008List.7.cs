@@ -11,7 +11,7 @@ using OPUS.Data.Main;
 using OPUS.WebService;
 using OPUS.General;
 using OPUS.BusinessLogic.Controllers;
-using OPUS.BusinessLogic.ConfigurationManager;
+// stands nowhere: using OPUS.BusinessLogic.ConfigurationManager;
 using OPUS.BusinessLogic.DA;
 using OPUS.UI.General;
 using System.Diagnostics;
@@ -197,31 +197,6 @@ namespace OPUS.UI.Dental
             }
         }
 
-        private void mnuAfterCheck_Opening(object sender, CancelEventArgs e)
-        {
-           mnuDeleteAfterCheck.Visible = false;
-            bool isTreated = (Int16)gridTVRRows.SelectedRows[0].Cells["Treated"].Value == (int)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
-            mnuMarkAsReady.Enabled = !isTreated;
-            mnuMarkAsNotReady.Enabled = isTreated;
-         
-            if((Control.ModifierKeys != Keys.None) && 
-               (Control.ModifierKeys == Keys.Control))
-            {
-               mnuDeleteAfterCheck.Visible = true;
-
-               DentalController ctrl = new DentalController();
-               int SeClaimMessageID = int.Parse(gridTVRRows.SelectedRows[0].Cells["SeClaimMessageID"].Value.ToString());
-               if(ctrl.SeClaimMessageHasJournalRow(SeClaimMessageID))
-               {
-                  mnuDeleteAfterCheck.Enabled = false;
-               }
-               else
-               {
-                  mnuDeleteAfterCheck.Enabled = true;
-               }
-            }
-        }
-
         private void mnuItemSetClaimId_Click(object sender, EventArgs e)
         {
             try
@@ -255,46 +230,6 @@ namespace OPUS.UI.Dental
             {
                 HandleError(ex);
             }
-        }
-
-        private void mnuMarkAsReady_Click(object sender, EventArgs e)
-        {
-          if (rbnAfterCheck.Checked || rbnPAClaim.Checked)
-          {
-              gridTVRRows.SelectedRows[0].Cells["Treated"].Value = (short)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
-
-              DataRowView drvSelected = (DataRowView) gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
-              drvSelected.BeginEdit();
-              drvSelected["Treated"] = (short)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
-              drvSelected.EndEdit();
-
-              DentalWebService dentalService = new DentalWebService();
-              dentalService.updateSeClaimMessage(_dsClaimMessage, false);
-              drvSelected.Row.AcceptChanges(); 
-          }
-          else
-          {
-              gridTVRRows.SelectedRows[0].Cells["FKResponse"].Value = (short)OpusDefines.ClaimMessage.FKResponse.OK;
-          }
-        }
-
-        private void mnuMarkAsNotReady_Click(object sender, EventArgs e)
-        {
-          if (rbnAfterCheck.Checked || rbnPAClaim.Checked)
-          {
-              DataRowView drvSelected = (DataRowView) gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
-              drvSelected["Treated"] = (short)OpusDefines.ClaimMessage.AfterCheckResponse.SendError;
-              drvSelected.EndEdit();
-
-              DentalWebService dentalService = new DentalWebService();
-              dentalService.updateSeClaimMessage(_dsClaimMessage, false);
-              drvSelected.Row.AcceptChanges(); 
-          }
-          else
-          {
-              gridTVRRows.SelectedRows[0].Cells["FKResponse"].Value = (short)OpusDefines.ClaimMessage.FKResponse.Waiting;
-          }
-
         }
 
         /// <summary>
@@ -353,39 +288,11 @@ namespace OPUS.UI.Dental
             }
         }
 
-        private void submitStatisticalVisits()
-        {
-            //startup
-            DataView dvStatisticalVisits = (DataView)gridStatisticalVisits.DataSource;
-            dvStatisticalVisits.RowFilter = "Submitted = False";
-            PerformanceLogger.Instance.LogPerformance("Send to SIO", "Start", "submitStatisticalVisits");
-            _uiTVR2008Dental.SubmitStatisticalVisits(dvStatisticalVisits);
-
-            //display results
-            PerformanceLogger.Instance.LogPerformance("Display results", "Start", "submitStatisticalVisits");
-            fillFormDataStatisticalVisit(_clinicNo);
-
-        }
-
         private void btnDeleteSubmittedStatisticalVisits_Click(object sender, EventArgs e)
         {
             _uiTVR2008Dental.SetSubmittedStatisticalVisitAsDeleted();
 
             fillFormDataStatisticalVisit(_clinicNo);
-        }
-
-        private void btnSubmitStatisticalVisits_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                PerformanceLogger.Instance.FeatureStarted("Submit county statistics", "btnSubmitStatisticalVisits_Click");
-                submitStatisticalVisits();
-                PerformanceLogger.Instance.FeatureEnded("btnSubmitStatisticalVisits_Click");
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);                
-            }
         }
 
         private void btnCreateStatisticalVisits_Click(object sender, EventArgs e)
@@ -506,32 +413,6 @@ namespace OPUS.UI.Dental
                 gridStatisticalVisits.Rows[e.RowIndex].Selected = true;
                 //Set the context menu that appears for this row
                 e.ContextMenuStrip = mnuStatisticalVisit;
-            }
-        }
-
-        private void mnuPreAssessment_Opening(object sender, CancelEventArgs e)
-        {
-            try
-            {
-               bool isTretaed = (Int16)gridTVRRows.SelectedRows[0].Cells["Treated"].Value == (int)OpusDefines.ClaimMessage.AfterCheckResponse.OK;
-               mnuPreAssesmentMarkAsFinished.Enabled = !isTretaed;
-               mnuPreAssesmentMarkAsNotFinished.Enabled = isTretaed;
-               mnuDeletePreAssessment.Visible = false;
-               if (Control.ModifierKeys == Keys.None) return;
-               if (Control.ModifierKeys != Keys.Control) return;
-                 
-               mnuDeletePreAssessment.Visible = true;
-               DentalController ctrl = new DentalController();
-               int SeClaimMessageID = int.Parse(gridTVRRows.SelectedRows[0].Cells["SeClaimMessageID"].Value.ToString());
-               mnuDeletePreAssessment.Enabled = !ctrl.SeClaimMessageHasJournalRow(SeClaimMessageID);
-               
-
-            }
-            catch (Exception eee)
-            {
-                UserMessage.ShowError(this, "An error occured when opening the configuring the Pre-assessment context menu." +
-                    "The reported erorr is:  \r\n" + eee.Message);
- 
             }
         }
 

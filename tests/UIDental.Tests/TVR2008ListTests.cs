@@ -1,0 +1,73 @@
+using System;
+using System.Data;
+using System.Reflection;
+using System.Runtime.Serialization;
+using OPUS.UI.Dental;
+using Xunit;
+
+namespace UIDental.Tests
+{
+    public class TVR2008ListTests
+    {
+        // The claim list offers a correction for a claim that was sent and answered, that FK paid nothing for while
+        // Opus expected an amount, and that is not a correction already.
+        [Fact]
+        public void OnlyAnAnsweredUnpaidUncorrectedClaimCanBeCorrected()
+        {
+            DataTable claims = new DataTable("SeClaimMessage");
+            claims.Columns.Add("SubmittedDate", typeof(DateTime));
+            claims.Columns.Add("FKResponseDate", typeof(DateTime));
+            claims.Columns.Add("ClaimAmountResult", typeof(decimal));
+            claims.Columns.Add("OpusClaimAmountResult", typeof(decimal));
+            claims.Columns.Add("CorrectionType", typeof(short));
+            claims.Rows.Add(new DateTime(2024, 3, 1), new DateTime(2024, 3, 4), 0m, 500m, (short)0);
+            claims.Rows.Add(new DateTime(2024, 3, 1), new DateTime(2024, 3, 4), 0m, 500m, (short)1);
+            claims.Rows.Add(new DateTime(2024, 3, 1), DBNull.Value, 0m, 500m, (short)0);
+            claims.Rows.Add(new DateTime(2024, 3, 1), new DateTime(2024, 3, 4), 0m, 0m, (short)0);
+
+            object list = FormatterServices.GetUninitializedObject(typeof(frmTVR2008List));
+            GC.SuppressFinalize(list);
+            MethodInfo canBeCorrected = typeof(frmTVR2008List).GetMethod("CanRowBeCorrected", BindingFlags.NonPublic | BindingFlags.Instance);
+
+            bool[] result = new bool[claims.Rows.Count];
+            for (int i = 0; i < result.Length; i++)
+                result[i] = (bool)canBeCorrected.Invoke(list, new object[] { claims.DefaultView[i] });
+
+            Assert.Equal(new[] { true, false, false, false }, result);
+        }
+
+        // On opening, the claim list warns of what is not sent yet: claims, pre-assessments, after-checks and county
+        // statistics without a submitted date, and sent cases whose attachments got an error answer from FK.
+        [Fact]
+        public void UnsubmittedClaimsAreCountedByKind()
+        {
+            DataSet claims = new DataSet();
+            DataTable messages = claims.Tables.Add("SeClaimMessage");
+            messages.Columns.Add("SubmittedDate", typeof(DateTime));
+            messages.Columns.Add("PreAssessmentClaimStatus", typeof(short));
+            messages.Columns.Add("ClaimType", typeof(short));
+            messages.Columns.Add("FileItemStatus", typeof(int));
+            messages.Rows.Add(DBNull.Value, (short)0, (short)1, 0);
+            messages.Rows.Add(DBNull.Value, (short)1, (short)1, 0);
+            messages.Rows.Add(DBNull.Value, (short)0, (short)5, 0);
+            messages.Rows.Add(new DateTime(2024, 3, 1), (short)0, (short)1, 1);
+            messages.Rows.Add(new DateTime(2024, 3, 1), (short)0, (short)1, 2);
+            DataSet visits = new DataSet();
+            DataTable visitRows = visits.Tables.Add("SeStatisticalVisit");
+            visitRows.Columns.Add("Submitted", typeof(bool));
+            visitRows.Rows.Add(false);
+            visitRows.Rows.Add(true);
+
+            object list = FormatterServices.GetUninitializedObject(typeof(frmTVR2008List));
+            GC.SuppressFinalize(list);
+            BindingFlags inner = BindingFlags.NonPublic | BindingFlags.Instance;
+            typeof(frmTVR2008List).GetField("_dsClaimMessage", inner).SetValue(list, claims);
+            typeof(frmTVR2008List).GetField("_dsStatisticalVisits", inner).SetValue(list, visits);
+            object[] counts = new object[7];
+            typeof(frmTVR2008List).GetMethod("GetAmountOfUnsubmittedClaims", inner).Invoke(list, counts);
+
+            // pre-assessments, claims, statistics, after-checks, file errors of claims, pre-assessments, after-checks
+            Assert.Equal(new object[] { 1, 1, 1, 1, 1, 0, 0 }, counts);
+        }
+    }
+}
