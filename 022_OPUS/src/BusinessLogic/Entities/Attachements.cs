@@ -54,5 +54,21 @@ namespace OPUS.BusinessLogic.Entities
             file.Guid = FileGuid ?? Guid.Empty;
             return file;
         }
+
+        /// <summary>
+        /// Decodes the base64 content carried in the message into DecodedAttachment (006 ctrlMessageHeader, before saving).
+        /// </summary>
+        public void AttachmentDecoder()
+        {
+            if (!string.IsNullOrEmpty(Base64Container)) DecodedAttachment = Convert.FromBase64String(Base64Container);
+        }
+
+        /// <summary>
+        /// Writes the decoded content to path (006 ctrlMessageHeader's save dialog).
+        /// </summary>
+        public void SaveAttachment(string path)
+        {
+            File.WriteAllBytes(path, DecodedAttachment ?? new byte[0]);
+        }
     }
 }

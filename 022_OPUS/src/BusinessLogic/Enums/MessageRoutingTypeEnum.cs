@@ -6,6 +6,10 @@ namespace OPUS.BusinessLogic
         EXTERNAL = 1,
         INTERNAL = 2,
         // new (006 ctrlDialogueSender: a dialogue routed to a service shows the clinic's name and number; no SQL gives the value)
-        Service = 3
+        Service = 3,
+        // other names of the same routings (006 DialogueUIController, of another version): DialogueController.SendDialogue sends
+        // EXTERNAL to Galbemex and delivers INTERNAL in this database
+        GalbemexLink = EXTERNAL,
+        Local = INTERNAL
     }
 }
