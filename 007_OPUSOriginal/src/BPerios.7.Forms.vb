@@ -96,44 +96,4 @@ ErrorHandler:
         ClassError("BPerio2.Perios", "SaveData2", Err)
 
     End Function
-
-    ''' <summary>
-    ''' Overwrites medicine and comments only when the e-prescription service returns non-empty
-    ''' text. Otherwise the caller's values are kept. Cave text replaces comments; it is not
-    ''' appended.
-    ''' </summary>
-    Private Sub AddFMInformation(ByRef comments As String, ByRef medicine As String)
-        If OPUS.BusinessLogic.Const.General.UseFM Then
-            Dim o = OPUS.Global.OpusGlobal.Instance
-            Dim helper = New UI.Main.Helper.EPrescriptionNorwayEpicrisisHelper(o.ActiveUser.UserID)
-            ' The FM path is used only for an FM user with the API reachable. When UseFM is off,
-            ' the SFM helper is tried instead.
-            If o.ActiveUser.IsFMUser AndAlso helper.IsFMApiAvailable() Then
-                Dim prescriptionText = helper.GetFmPrescriptionText(o.ActiveCustomer.drActor)
-                If Not String.IsNullOrEmpty(prescriptionText) Then
-                    medicine = prescriptionText
-                End If
-
-                Dim caveText = helper.GetFmCaveText(o.ActiveCustomer.drActor)
-                If Not String.IsNullOrEmpty(caveText) Then
-                    comments = caveText
-                End If
-            End If
-        Else
-            ' Declared As Object, so IsSfmAvailable and the text members are resolved by late
-            ' binding at run time.
-            Dim hasSfmEpicrisisHelper As Object = New UI.Main.Helper.SfmEpicrisisHelper()
-            If hasSfmEpicrisisHelper.IsSfmAvailable Then
-                Dim prescriptionText As String = hasSfmEpicrisisHelper.GetPrescriptionText
-                If Not String.IsNullOrEmpty(prescriptionText) Then
-                    medicine = prescriptionText
-                End If
-
-                Dim caveText As String = hasSfmEpicrisisHelper.GetCaveText
-                If Not String.IsNullOrEmpty(caveText) Then
-                    comments = caveText
-                End If
-            End If
-        End If
-    End Sub
 End Class

@@ -85,4 +85,49 @@ Partial Public Class Journal
         ' An audit entry is recorded for every print request, after the request is posted.
         Me.AuditRegisterDialoguePrinted()
     End Sub
+
+    Private Function CanContinueWithRemittanceOrRemittanceResponse(ByVal prescriptions As List(Of Prescription), ByVal messageType As EPrescriptionDraftTypeMessage) As Boolean
+        Return New Helper.EPrescriptionNorwayEpicrisisHelper().CanContinueWithRemittanceOrRemittanceResponse(prescriptions, messageType)
+    End Function
+
+    Private Function GetFmCaveText() As String
+        If BusinessLogic.Const.General.UseFM Then
+            Dim opusInstance As OpusGlobal = OpusGlobal.Instance()
+            Dim fmLibrary As Helper.EPrescriptionNorwayEpicrisisHelper = New Helper.EPrescriptionNorwayEpicrisisHelper(opusInstance.ActiveUser.UserID)
+            If opusInstance.ActiveUser.IsFMUser AndAlso fmLibrary.IsFMApiAvailable Then
+                Return fmLibrary.GetFmCaveText(opusInstance.ActiveCustomer.drActor)
+            End If
+            Return Nothing
+        Else
+            ' The SFM helper is typed as Object, so IsSfmAvailable and GetCaveText are bound at
+            ' run time rather than checked at compile time.
+            Dim libraryHelper As Object = New Helper.SfmEpicrisisHelper()
+
+            If (Not libraryHelper.IsSfmAvailable()) Then
+                Return Nothing
+            End If
+
+            Return libraryHelper.GetCaveText()
+        End If
+    End Function
+
+    Private Function GetFmPrescriptionText() As String
+        If BusinessLogic.Const.General.UseFM Then
+            Dim opusInstance As OpusGlobal = OpusGlobal.Instance()
+            Dim fmLibrary As Helper.EPrescriptionNorwayEpicrisisHelper = New Helper.EPrescriptionNorwayEpicrisisHelper(opusInstance.ActiveUser.UserID)
+            If opusInstance.ActiveUser.IsFMUser AndAlso fmLibrary.IsFMApiAvailable Then
+                Return fmLibrary.GetFmPrescriptionText(opusInstance.ActiveCustomer.drActor)
+            End If
+            Return Nothing
+        Else
+            Dim libraryHelper As Object = New Helper.SfmEpicrisisHelper()
+
+            If (Not libraryHelper.IsSfmAvailable()) Then
+                Return Nothing
+            End If
+
+            Return libraryHelper.GetPrescriptionText()
+        End If
+    End Function
+
 End Class

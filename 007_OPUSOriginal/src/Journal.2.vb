@@ -227,4 +227,144 @@ Partial Public Class Journal
         res = 0
         sqlExecute(cstRowsSQL, res, True)
     End Sub
+
+    ''' <summary>
+    ''' Walks the rows in table order and returns the high-cost amount for the rows after the last
+    ''' 1300 line. It also adds to dblSumTVR2008 and, in the 32001 branch, overwrites Hon in rows of
+    ''' the given dataset, so the caller's data changes.
+    ''' </summary>
+    Private Function GetHighCostAmountForSpecificRows(ByVal ds As DataSet) As Double
+
+        Dim thisInsertedRowAmount As Double = 0
+        Dim totalInsertedRows As Double = 0
+
+        For Each journalRow As DataRow In ds.Tables(0).Rows
+            Select Case journalRow.Item("Kode")
+                ' A 1300 line drops everything summed so far, so only rows after the last 1300
+                ' count. The result therefore depends on the row order of the table.
+                Case 1300S
+                    thisInsertedRowAmount = 0
+                Case 1402S
+
+                    thisInsertedRowAmount += _
+                        DataKonv.IkkeNullTall(journalRow("RefHon")) + _
+                        DataKonv.IkkeNullTall(journalRow("RefTB"))
+
+                    ' A 32001 line carries first parts (RefTB, then RefHon). These are used up
+                    ' against treatment rows, largest Hon first. Each row's counted amount, the
+                    ' lower of Hon and FkHon2, is reduced by the first part still left, but never
+                    ' below zero.
+                    Case 32001S
+                        'code for registration of total fee
+                        Dim dictionaryOfHonCorrectionPerRow As New Dictionary(Of Integer, Decimal)
+                        Dim listOfRowsThatShouldHaveHonZeroed As New List(Of Integer)
+                        Dim thisAmount As Double = 0
+
+                        Dim totalHonFirstPart As Double = DataKonv.IkkeNullTall(journalRow("RefHon"))
+                        Dim totalSTBFirstPart As Double = DataKonv.IkkeNullTall(journalRow("RefTB"))
+
+                        If totalSTBFirstPart > 0 Then
+                            Dim filterExpression As String = Me.GetValidSTBTreatmentCodesExpressionString()
+                            Dim expressionSort As String = "Hon DESC, FkHon2 ASC" 'Compensation amount is in column FkHon2
+                            Dim dataRowArray() As DataRow = ds.Tables(0).Select(filterExpression, expressionSort)
+
+                            For Each treatmentRow As DataRow In dataRowArray
+
+                                If totalSTBFirstPart > 0 Then
+                                    ' Example: with 300 of STB left and a row with Hon 500 and
+                                    ' FkHon2 400, 400 is taken off and 100 is added back, a net
+                                    ' cut of 300. The 200 left of Hon is stored as the row's
+                                    ' correction, and the remainder becomes -200, so later rows
+                                    ' are not touched.
+                                    If treatmentRow("Hon") <= treatmentRow("FkHon2") Then
+                                        thisInsertedRowAmount -= treatmentRow("Hon")
+                                        thisAmount = treatmentRow("Hon") - totalSTBFirstPart
+                                    Else
+                                        thisInsertedRowAmount -= treatmentRow("FkHon2")
+                                        thisAmount = treatmentRow("FkHon2") - totalSTBFirstPart
+                                    End If
+                                    Dim originalTreatmentHonValue As Double = CType(treatmentRow("Hon"), Double)
+
+                                    ' A row whose Hon is below the STB still left is used up
+                                    ' entirely. It is left out of the Hon pass, and the leftover
+                                    ' carries to the next row. Example: 300 left against Hon 200
+                                    ' carries 100 on.
+                                    If (totalSTBFirstPart - treatmentRow("Hon")) > 0 Then
+                                        listOfRowsThatShouldHaveHonZeroed.Add(CType(treatmentRow("ID"), Integer))
+                                    Else
+                                        dictionaryOfHonCorrectionPerRow.Add(CType(treatmentRow("ID"), Integer), CType(originalTreatmentHonValue - totalSTBFirstPart, Decimal))
+                                    End If
+                                    'Rest STBFirstPart:
+                                    totalSTBFirstPart = totalSTBFirstPart - originalTreatmentHonValue
+
+                                    ' Clamping stops a first part larger than the row from adding
+                                    ' a negative amount back.
+                                    If thisAmount < 0 Then
+                                        thisAmount = 0
+                                    End If
+
+                                    thisInsertedRowAmount += thisAmount
+                                End If
+                            Next
+                        End If
+
+                        ' The Hon pass only sees rows of the same TVRID as the 32001 line. Rows
+                        ' fully used up by the STB pass are excluded.
+                        If totalHonFirstPart > 0 Then
+                            Dim hz As String = String.Join(",", listOfRowsThatShouldHaveHonZeroed.ToArray())
+                            Dim filterExpression As String = "Kode <> 32001 AND TVRID = " & journalRow("TVRID")
+                            If hz <> "" Then
+                                filterExpression &= "AND ID NOT IN (" & hz & ")"
+                            End If
+
+                            Dim expressionSort As String = "Hon DESC, FkHon2 ASC" 'Compensation amount is in column FkHon2
+                            Dim dataRowArray() As DataRow = ds.Tables(0).Select(filterExpression, expressionSort)
+
+                            For Each treatmentRow As DataRow In dataRowArray
+
+                                If totalHonFirstPart > 0 Then
+                                    If dictionaryOfHonCorrectionPerRow.ContainsKey(treatmentRow("ID")) Then
+                                        ' Writes the corrected Hon back into the row itself, so
+                                        ' the comparison below uses the Hon left after the STB
+                                        ' pass.
+                                        treatmentRow("Hon") = dictionaryOfHonCorrectionPerRow(treatmentRow("ID"))
+                                    End If
+
+                                    If treatmentRow("Hon") <= treatmentRow("FkHon2") Then
+                                        thisInsertedRowAmount -= treatmentRow("Hon")
+                                        thisAmount = treatmentRow("Hon") - totalHonFirstPart
+                                    Else
+                                        thisInsertedRowAmount -= treatmentRow("FkHon2")
+                                        thisAmount = treatmentRow("FkHon2") - totalHonFirstPart
+                                    End If
+
+                                    'Rest honfirstpart:
+                                    totalHonFirstPart -= treatmentRow("Hon")
+
+                                    If thisAmount < 0 Then
+                                        thisAmount = 0
+                                    End If
+
+                                    thisInsertedRowAmount += thisAmount
+                                End If
+                            Next
+                        End If
+
+                        ' 32010 lines add nothing.
+                        Case 32010
+                        Case Else
+                            ' Lines with Kode 0 add nothing. dblSumTVR2008 is only ever added to
+                            ' here, so the caller must reset it before a new sum.
+                            If journalRow("Kode") <> 0 Then
+                            totalInsertedRows = Svensk.GetCompensationSumTVR2008(Me.dblTotalHighCostTVR2008, DataKonv.IkkeNullTall(journalRow("FkHon2")))
+                            Me.dblSumTVR2008 += totalInsertedRows
+
+                            thisInsertedRowAmount += DataKonv.IkkeNullTall(journalRow("FkHon2"))
+                        End If
+            End Select
+        Next
+
+        Return thisInsertedRowAmount
+    End Function
+
 End Class

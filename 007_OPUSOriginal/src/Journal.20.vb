@@ -339,4 +339,11 @@ Partial Public Class Journal
     '144107 Special condition added for legemiddel to avoid the billing error
 
 
+
+    Private Sub VerifyUserPassword(ByVal sender As Object, ByVal e As BusinessLogic.EventArg.VerifyPasswordArgs)
+        ' The password checked is the worker password of the employee that provides for the row's
+        ' SBID.
+        e.PasswordVerified = CheckPassword(OPUS_PW_Type.cPW_Worker, GetProviderEmployeeID(e.JournalSBID))
+    End Sub
+
 End Class

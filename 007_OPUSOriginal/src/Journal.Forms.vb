@@ -959,25 +959,6 @@ Partial Public Class Journal
         ' Reset after the dialog, whether or not a line was added.
         GLBLong = 0
     End Sub
-
-    ' From Journal.frm.3.vb; waits for: Type 'frm_rptTekster' is not defined.
-	Friend Sub mRediger_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mRediger.Click
-		Try
-            ' The business's own BLID is used only when company-specific report texts are enabled.
-            ' Otherwise 0 is passed.
-            Dim BLId As Integer = If(OPUS.Global.OpusGlobal.Instance.ActiveBusiness.UseCompanySpecificReportTexts, OPUS.Global.OpusGlobal.Instance.ActiveBusiness.BLID, 0)
-            ' A form shown with ShowDialog is hidden, not disposed, when it closes. The Using
-            ' block disposes it.
-            Using f = New frm_rptTekster(BLId)
-                f.ShowDialog()
-            End Using
-
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
-
-	End Sub
-
     ' From Journal.frm.3.vb; waits for: 'frmRecordInfo' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub mVivJrTxt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mVivJrTxt.Click
         ' Shows the shared DefInstance modally, so the journal waits until it is closed.

@@ -1674,49 +1674,6 @@ Partial Public Class Journal
 
         Return Nothing
     End Function
-
-    ' From Journal.12.vb; waits for: Type 'Helper.EPrescriptionNorwayEpicrisisHelper' is not defined.
-    Private Function GetFmCaveText() As String
-        If BusinessLogic.Const.General.UseFM Then
-            Dim opusInstance As OpusGlobal = OpusGlobal.Instance()
-            Dim fmLibrary As Helper.EPrescriptionNorwayEpicrisisHelper = New Helper.EPrescriptionNorwayEpicrisisHelper(opusInstance.ActiveUser.UserID)
-            If opusInstance.ActiveUser.IsFMUser AndAlso fmLibrary.IsFMApiAvailable Then
-                Return fmLibrary.GetFmCaveText(opusInstance.ActiveCustomer.drActor)
-            End If
-            Return Nothing
-        Else
-            ' The SFM helper is typed as Object, so IsSfmAvailable and GetCaveText are bound at
-            ' run time rather than checked at compile time.
-            Dim libraryHelper As Object = New Helper.SfmEpicrisisHelper()
-
-            If (Not libraryHelper.IsSfmAvailable()) Then
-                Return Nothing
-            End If
-
-            Return libraryHelper.GetCaveText()
-        End If
-    End Function
-
-    ' From Journal.12.vb; waits for: Type 'Helper.EPrescriptionNorwayEpicrisisHelper' is not defined.
-    Private Function GetFmPrescriptionText() As String
-        If BusinessLogic.Const.General.UseFM Then
-            Dim opusInstance As OpusGlobal = OpusGlobal.Instance()
-            Dim fmLibrary As Helper.EPrescriptionNorwayEpicrisisHelper = New Helper.EPrescriptionNorwayEpicrisisHelper(opusInstance.ActiveUser.UserID)
-            If opusInstance.ActiveUser.IsFMUser AndAlso fmLibrary.IsFMApiAvailable Then
-                Return fmLibrary.GetFmPrescriptionText(opusInstance.ActiveCustomer.drActor)
-            End If
-            Return Nothing
-        Else
-            Dim libraryHelper As Object = New Helper.SfmEpicrisisHelper()
-
-            If (Not libraryHelper.IsSfmAvailable()) Then
-                Return Nothing
-            End If
-
-            Return libraryHelper.GetPrescriptionText()
-        End If
-    End Function
-
     ' From Journal.12.vb; waits for: 'CreateNewFromAuto' is not a member of 'RemittanceFormModesEnum'.
     Private Sub ShowRemittanceHalsonet()
         Dim obj As New OpenRemittanceEventArgs
@@ -3940,147 +3897,6 @@ Partial Public Class Journal
         End Try
         MyBase.Dispose(Disposing)
     End Sub
-
-    ' From Journal.2.vb; waits for: 'GetCompensationSumTVR2008' is not a member of 'Svensk'.
-    ''' <summary>
-    ''' Walks the rows in table order and returns the high-cost amount for the rows after the last
-    ''' 1300 line. It also adds to dblSumTVR2008 and, in the 32001 branch, overwrites Hon in rows of
-    ''' the given dataset, so the caller's data changes.
-    ''' </summary>
-    Private Function GetHighCostAmountForSpecificRows(ByVal ds As DataSet) As Double
-
-        Dim thisInsertedRowAmount As Double = 0
-        Dim totalInsertedRows As Double = 0
-
-        For Each journalRow As DataRow In ds.Tables(0).Rows
-            Select Case journalRow.Item("Kode")
-                ' A 1300 line drops everything summed so far, so only rows after the last 1300
-                ' count. The result therefore depends on the row order of the table.
-                Case 1300S
-                    thisInsertedRowAmount = 0
-                Case 1402S
-
-                    thisInsertedRowAmount += _
-                        DataKonv.IkkeNullTall(journalRow("RefHon")) + _
-                        DataKonv.IkkeNullTall(journalRow("RefTB"))
-
-                    ' A 32001 line carries first parts (RefTB, then RefHon). These are used up
-                    ' against treatment rows, largest Hon first. Each row's counted amount, the
-                    ' lower of Hon and FkHon2, is reduced by the first part still left, but never
-                    ' below zero.
-                    Case 32001S
-                        'code for registration of total fee
-                        Dim dictionaryOfHonCorrectionPerRow As New Dictionary(Of Integer, Decimal)
-                        Dim listOfRowsThatShouldHaveHonZeroed As New List(Of Integer)
-                        Dim thisAmount As Double = 0
-
-                        Dim totalHonFirstPart As Double = DataKonv.IkkeNullTall(journalRow("RefHon"))
-                        Dim totalSTBFirstPart As Double = DataKonv.IkkeNullTall(journalRow("RefTB"))
-
-                        If totalSTBFirstPart > 0 Then
-                            Dim filterExpression As String = Me.GetValidSTBTreatmentCodesExpressionString()
-                            Dim expressionSort As String = "Hon DESC, FkHon2 ASC" 'Compensation amount is in column FkHon2
-                            Dim dataRowArray() As DataRow = ds.Tables(0).Select(filterExpression, expressionSort)
-
-                            For Each treatmentRow As DataRow In dataRowArray
-
-                                If totalSTBFirstPart > 0 Then
-                                    ' Example: with 300 of STB left and a row with Hon 500 and
-                                    ' FkHon2 400, 400 is taken off and 100 is added back, a net
-                                    ' cut of 300. The 200 left of Hon is stored as the row's
-                                    ' correction, and the remainder becomes -200, so later rows
-                                    ' are not touched.
-                                    If treatmentRow("Hon") <= treatmentRow("FkHon2") Then
-                                        thisInsertedRowAmount -= treatmentRow("Hon")
-                                        thisAmount = treatmentRow("Hon") - totalSTBFirstPart
-                                    Else
-                                        thisInsertedRowAmount -= treatmentRow("FkHon2")
-                                        thisAmount = treatmentRow("FkHon2") - totalSTBFirstPart
-                                    End If
-                                    Dim originalTreatmentHonValue As Double = CType(treatmentRow("Hon"), Double)
-
-                                    ' A row whose Hon is below the STB still left is used up
-                                    ' entirely. It is left out of the Hon pass, and the leftover
-                                    ' carries to the next row. Example: 300 left against Hon 200
-                                    ' carries 100 on.
-                                    If (totalSTBFirstPart - treatmentRow("Hon")) > 0 Then
-                                        listOfRowsThatShouldHaveHonZeroed.Add(CType(treatmentRow("ID"), Integer))
-                                    Else
-                                        dictionaryOfHonCorrectionPerRow.Add(CType(treatmentRow("ID"), Integer), CType(originalTreatmentHonValue - totalSTBFirstPart, Decimal))
-                                    End If
-                                    'Rest STBFirstPart:
-                                    totalSTBFirstPart = totalSTBFirstPart - originalTreatmentHonValue
-
-                                    ' Clamping stops a first part larger than the row from adding
-                                    ' a negative amount back.
-                                    If thisAmount < 0 Then
-                                        thisAmount = 0
-                                    End If
-
-                                    thisInsertedRowAmount += thisAmount
-                                End If
-                            Next
-                        End If
-
-                        ' The Hon pass only sees rows of the same TVRID as the 32001 line. Rows
-                        ' fully used up by the STB pass are excluded.
-                        If totalHonFirstPart > 0 Then
-                            Dim hz As String = String.Join(",", listOfRowsThatShouldHaveHonZeroed.ToArray())
-                            Dim filterExpression As String = "Kode <> 32001 AND TVRID = " & journalRow("TVRID")
-                            If hz <> "" Then
-                                filterExpression &= "AND ID NOT IN (" & hz & ")"
-                            End If
-
-                            Dim expressionSort As String = "Hon DESC, FkHon2 ASC" 'Compensation amount is in column FkHon2
-                            Dim dataRowArray() As DataRow = ds.Tables(0).Select(filterExpression, expressionSort)
-
-                            For Each treatmentRow As DataRow In dataRowArray
-
-                                If totalHonFirstPart > 0 Then
-                                    If dictionaryOfHonCorrectionPerRow.ContainsKey(treatmentRow("ID")) Then
-                                        ' Writes the corrected Hon back into the row itself, so
-                                        ' the comparison below uses the Hon left after the STB
-                                        ' pass.
-                                        treatmentRow("Hon") = dictionaryOfHonCorrectionPerRow(treatmentRow("ID"))
-                                    End If
-
-                                    If treatmentRow("Hon") <= treatmentRow("FkHon2") Then
-                                        thisInsertedRowAmount -= treatmentRow("Hon")
-                                        thisAmount = treatmentRow("Hon") - totalHonFirstPart
-                                    Else
-                                        thisInsertedRowAmount -= treatmentRow("FkHon2")
-                                        thisAmount = treatmentRow("FkHon2") - totalHonFirstPart
-                                    End If
-
-                                    'Rest honfirstpart:
-                                    totalHonFirstPart -= treatmentRow("Hon")
-
-                                    If thisAmount < 0 Then
-                                        thisAmount = 0
-                                    End If
-
-                                    thisInsertedRowAmount += thisAmount
-                                End If
-                            Next
-                        End If
-
-                        ' 32010 lines add nothing.
-                        Case 32010
-                        Case Else
-                            ' Lines with Kode 0 add nothing. dblSumTVR2008 is only ever added to
-                            ' here, so the caller must reset it before a new sum.
-                            If journalRow("Kode") <> 0 Then
-                            totalInsertedRows = Svensk.GetCompensationSumTVR2008(Me.dblTotalHighCostTVR2008, DataKonv.IkkeNullTall(journalRow("FkHon2")))
-                            Me.dblSumTVR2008 += totalInsertedRows
-
-                            thisInsertedRowAmount += DataKonv.IkkeNullTall(journalRow("FkHon2"))
-                        End If
-            End Select
-        Next
-
-        Return thisInsertedRowAmount
-    End Function
-
     ' From Journal.20.vb; waits for: Type 'SubscriptionFunctions' is not defined.
     Private Sub MenuEndSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
@@ -4116,14 +3932,6 @@ Partial Public Class Journal
 
 
     End Sub
-
-    ' From Journal.20.vb; waits for: 'CheckPassword' is not declared. It may be inaccessible due to its protection level.
-    Private Sub VerifyUserPassword(ByVal sender As Object, ByVal e As BusinessLogic.EventArg.VerifyPasswordArgs)
-        ' The password checked is the worker password of the employee that provides for the row's
-        ' SBID.
-        e.PasswordVerified = CheckPassword(OPUS_PW_Type.cPW_Worker, GetProviderEmployeeID(e.JournalSBID))
-    End Sub
-
     ' From Journal.20.vb; waits for: 'IsInvoiceExported' is not a member of 'InvoiceExportController'.
     Private Function IsExportedInvoiceRow(id As Integer) As Boolean
 
@@ -8392,91 +8200,6 @@ Partial Public Class Journal
     Private Sub mnuNav0807_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNav0807.Click
         Call Norsk.StartNAV0807(0, 2019)
     End Sub
-
-    ' From JournalProcedures.vb; waits for: 'Change' is not a member of 'Permission'.
-    ''' <summary>
-    ''' Sets which journal actions are enabled for the selected row, from its Kode and Status and
-    ''' the user's rights.
-    ''' </summary>
-    Private Sub mJrGrid_Popup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mJrGrid.Popup
-
-        Dim accessType As Integer
-        Dim specialistStatus As String
-
-        ' Menu states are only updated when the row has a nonzero Kode; otherwise every item keeps
-        ' the Enabled value it had after the previous popup.
-        If (DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value) <> 0) Then
-            accessType = objJr.rs.Fields("Kode").Value
-            specialistStatus = objJr.rs.Fields("Status").Value
-            ' All three flags start True, so an entry that matches none of the branches below gets
-            ' delete, change and restore enabled without any permission check.
-            Dim bDeleteEntry As Boolean = True, bChangeEntry As Boolean = True, bRestoreEntry As Boolean = True
-            ' The range is inclusive, so Kode 10000 and 12999 both count. Kode 12700 also lies
-            ' inside it, so a row with status "D" takes this branch and only status "PSD" reaches
-            ' the next one.
-            If specialistStatus = "D" AndAlso accessType >= 10000 _
-                    AndAlso accessType <= 12999 Then
-                bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_06_01_EkspTransReada, Permission.Delete)
-                bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_06_01_EkspTransReada, Permission.Change)
-                bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-            ElseIf specialistStatus = "PSD" AndAlso accessType _
-                = 12700 Then
-                bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_01_Psd_trans, Permission.Delete)
-                bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_01_Psd_trans, Permission.Change)
-                bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-            ElseIf accessType >= 24000 AndAlso accessType <= 29999 Then
-                If specialistStatus = "P" Then
-                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_08_01_Pribeh_trans, Permission.Delete)
-                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_08_01_Pribeh_trans, Permission.Change)
-                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-                ElseIf specialistStatus = "PSP" AndAlso accessType _
-                    = 29500 Then
-                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_03_PsSpecBeh_trans, Permission.Delete)
-                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_03_PsSpecBeh_trans, Permission.Change)
-                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-                ElseIf specialistStatus = "U" Then
-                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_07_01_Ureda_trans, Permission.Delete)
-                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_07_01_Ureda_trans, Permission.Change)
-                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-                ElseIf specialistStatus = "PSU" AndAlso accessType _
-                    = 29500 Then
-                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_04_PsSpecUred_trans, Permission.Delete)
-                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_04_PsSpecUred_trans, Permission.Change)
-                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
-                End If
-            End If
-
-            mSlett.Enabled = bDeleteEntry
-
-            ' For Kode 32000 and 32001 the change items are not touched, so they keep their state
-            ' from the last popup rather than following bChangeEntry.
-            If Not accessType = 32000 And Not accessType = 32001 Then
-                mAEndreTekst.Enabled = bChangeEntry
-                mAEndreFlater.Enabled = bChangeEntry
-                mAEndreBehTid.Enabled = bChangeEntry
-                mEndreBeh.Enabled = bChangeEntry
-
-                mAEndreBel.Enabled = bChangeEntry
-                mAEndre.Enabled = bChangeEntry
-            End If
-
-            ' With OpusLang 0, a patient whose ContactType is -32000 can never restore an entry
-            ' with Kode 2400, whatever the permissions say.
-            If OpusLang = 0 Then
-                If objPas.ContactType = -32000 AndAlso accessType = 2400 Then
-                    bRestoreEntry = False
-                End If
-            End If
-            ' Restoring needs both the restore right and the change right; either one alone leaves
-            ' the item disabled.
-            If bRestoreEntry And bChangeEntry Then
-                mnuAterforJournal.Enabled = True
-            Else
-                mnuAterforJournal.Enabled = False
-            End If
-        End If
-    End Sub
-
     ' From JournalProcedures.vb; waits for: 'mSurgeryEpicrisis_Click' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Only F2 is handled; other keys are ignored.
@@ -8853,12 +8576,6 @@ Partial Public Class Journal
 	Friend Sub mPerioReg_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mPerioReg.Popup
 		mPerioReg_Click(eventSender, eventArgs)
 	End Sub
-
-    ' From Journal.frm.3.vb; waits for: 'mRediger_Click' is not declared. It may be inaccessible due to its protection level.
-	Friend Sub mRediger_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mRediger.Popup
-		mRediger_Click(eventSender, eventArgs)
-	End Sub
-
     ' From Journal.frm.3.vb; waits for: 'mVivJrTxt_Click' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub mVivJrTxt_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mVivJrTxt.Popup
 		mVivJrTxt_Click(eventSender, eventArgs)

@@ -314,5 +314,27 @@ Partial Public Class Journal
 	'UPGRADE_WARNING: Event TEndodoM.Popup may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
 	
 	
+
+	Friend Sub mRediger_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mRediger.Click
+		Try
+            ' The business's own BLID is used only when company-specific report texts are enabled.
+            ' Otherwise 0 is passed.
+            Dim BLId As Integer = If(OPUS.Global.OpusGlobal.Instance.ActiveBusiness.UseCompanySpecificReportTexts, OPUS.Global.OpusGlobal.Instance.ActiveBusiness.BLID, 0)
+            ' A form shown with ShowDialog is hidden, not disposed, when it closes. The Using
+            ' block disposes it.
+            Using f = New frm_rptTekster(BLId)
+                f.ShowDialog()
+            End Using
+
+        Catch ex As Exception
+            HandleError(ex)
+        End Try
+
+	End Sub
+
+	Friend Sub mRediger_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mRediger.Popup
+		mRediger_Click(eventSender, eventArgs)
+	End Sub
+
 End Class
 #End If

@@ -414,4 +414,88 @@ Partial Public Class Journal
             HandleError(ex)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Sets which journal actions are enabled for the selected row, from its Kode and Status and
+    ''' the user's rights.
+    ''' </summary>
+    Private Sub mJrGrid_Popup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mJrGrid.Popup
+
+        Dim accessType As Integer
+        Dim specialistStatus As String
+
+        ' Menu states are only updated when the row has a nonzero Kode; otherwise every item keeps
+        ' the Enabled value it had after the previous popup.
+        If (DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value) <> 0) Then
+            accessType = objJr.rs.Fields("Kode").Value
+            specialistStatus = objJr.rs.Fields("Status").Value
+            ' All three flags start True, so an entry that matches none of the branches below gets
+            ' delete, change and restore enabled without any permission check.
+            Dim bDeleteEntry As Boolean = True, bChangeEntry As Boolean = True, bRestoreEntry As Boolean = True
+            ' The range is inclusive, so Kode 10000 and 12999 both count. Kode 12700 also lies
+            ' inside it, so a row with status "D" takes this branch and only status "PSD" reaches
+            ' the next one.
+            If specialistStatus = "D" AndAlso accessType >= 10000 _
+                    AndAlso accessType <= 12999 Then
+                bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_06_01_EkspTransReada, Permission.Delete)
+                bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_06_01_EkspTransReada, Permission.Change)
+                bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
+            ElseIf specialistStatus = "PSD" AndAlso accessType _
+                = 12700 Then
+                bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_01_Psd_trans, Permission.Delete)
+                bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_01_Psd_trans, Permission.Change)
+                bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
+            ElseIf accessType >= 24000 AndAlso accessType <= 29999 Then
+                If specialistStatus = "P" Then
+                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_08_01_Pribeh_trans, Permission.Delete)
+                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_08_01_Pribeh_trans, Permission.Change)
+                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
+                ElseIf specialistStatus = "PSP" AndAlso accessType _
+                    = 29500 Then
+                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_03_PsSpecBeh_trans, Permission.Delete)
+                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_03_PsSpecBeh_trans, Permission.Change)
+                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
+                ElseIf specialistStatus = "U" Then
+                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_07_01_Ureda_trans, Permission.Delete)
+                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_07_01_Ureda_trans, Permission.Change)
+                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
+                ElseIf specialistStatus = "PSU" AndAlso accessType _
+                    = 29500 Then
+                    bDeleteEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_04_PsSpecUred_trans, Permission.Delete)
+                    bChangeEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_10_04_PsSpecUred_trans, Permission.Change)
+                    bRestoreEntry = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.File_11_06_TollMedBehReada2, Permission.Execute)
+                End If
+            End If
+
+            mSlett.Enabled = bDeleteEntry
+
+            ' For Kode 32000 and 32001 the change items are not touched, so they keep their state
+            ' from the last popup rather than following bChangeEntry.
+            If Not accessType = 32000 And Not accessType = 32001 Then
+                mAEndreTekst.Enabled = bChangeEntry
+                mAEndreFlater.Enabled = bChangeEntry
+                mAEndreBehTid.Enabled = bChangeEntry
+                mEndreBeh.Enabled = bChangeEntry
+
+                mAEndreBel.Enabled = bChangeEntry
+                mAEndre.Enabled = bChangeEntry
+            End If
+
+            ' With OpusLang 0, a patient whose ContactType is -32000 can never restore an entry
+            ' with Kode 2400, whatever the permissions say.
+            If OpusLang = 0 Then
+                If objPas.ContactType = -32000 AndAlso accessType = 2400 Then
+                    bRestoreEntry = False
+                End If
+            End If
+            ' Restoring needs both the restore right and the change right; either one alone leaves
+            ' the item disabled.
+            If bRestoreEntry And bChangeEntry Then
+                mnuAterforJournal.Enabled = True
+            Else
+                mnuAterforJournal.Enabled = False
+            End If
+        End If
+    End Sub
+
 End Class

@@ -107,13 +107,6 @@ Err_:
         Call OpenMDIChild(New OPUS.Original.frmOmsetn)
 
     End Sub
-
-    Public Sub StartAvtrykk()
-
-        Dim frmAvtrykk As New Avtrykk
-        frmAvtrykk.ShowDialog()
-    End Sub
-
     Public Sub LagKvittering(ByVal jrID As Integer, ByVal Spes As Boolean, Optional ByVal kopia As Boolean = False, Optional ByVal bReceiptAgaintInvoice As Boolean = False)
         On Error GoTo ERR_
         Dim bMiniKvitteing As Boolean = False

@@ -30,4 +30,11 @@ Partial Public Module MainOpus
         REGNSKAP.GlbPurrAvbrutt = 0
     End Sub
 
+
+    Public Sub StartAvtrykk()
+
+        Dim frmAvtrykk As New Avtrykk
+        frmAvtrykk.ShowDialog()
+    End Sub
+
 End Module

@@ -9,44 +9,6 @@ ErrorHandler:
         Err.Description &= vbCrLf & "OPUS"
         Call Err.Raise(Err.Number, Err.Source, Err.Description)
     End Function
-
-    ''' <summary>
-    ''' Prints rptTilbud built from ds with the PRINTTYPE_DRABEVIK print type. Failures are shown, not
-    ''' thrown.
-    ''' </summary>
-    Sub PrintTilbud(ByVal ds As System.Data.DataSet)
-        Try
-            UI.General.PrintUI.PrintReport(New rptTilbud(ds), UI.General.PrintType.PRINTTYPE_DRABEVIK)
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' Counterpart of GetChildDentalCareForm. IniForm and the active subscription grid are loaded
-    ''' only when the tag held "1".
-    ''' </summary>
-    Function GetSESubscriptionForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetSESubscriptionForm
-        Try
-
-            Dim f As New frmAbonn
-            If f.Tag = "1" Then
-                f.Tag = "0"
-                f.IniForm()
-                f.chkAktiv.CheckState = CheckState.Checked
-                f.FillAbGrid()
-
-            Else
-                f.Tag = "0"
-            End If
-            Return f
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
-
     ''' <summary>
     ''' With abonnemang True, the form is used only to debit. The entry with item data 7 is
     ''' selected, the debit handler runs, and Nothing is returned. Otherwise the form is returned
@@ -373,11 +335,6 @@ ErrorHandler:
     Sub PrintIA050614() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050614
         SkrivNoTrygdRegnAnnen(0, True)
     End Sub
-
-    Sub PrintIA050620_09() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050620_09
-        SkrivNoTrygdSkjema09(0, True, False, "")
-    End Sub
-
     Sub PrintIA050620() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050620
         SkrivNoTrygdSkjema08(0, True, False, "")
     End Sub
@@ -385,11 +342,6 @@ ErrorHandler:
     Sub PrintIA050612() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050612
         SkrivNoTrygdSkjema(0, True)
     End Sub
-
-    Sub PrintIA130008() Implements BusinessLogic.Interfaces.IClassicService.PrintIA130008
-        SkrivNoTrygdSoknadYrkesskade(0)
-    End Sub
-
     Sub OpenInvoice(ByVal plannedTreatment As Boolean) Implements BusinessLogic.Interfaces.IClassicService.OpenInvoice
 
         On Error GoTo ErrorHandler
@@ -489,46 +441,6 @@ ErrorHandler:
         Err.Description &= vbCrLf & "OPUS"
         Call Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
-
-    ''' <summary>
-    ''' Sends the close message "X" to the program named in the first link. Digident is stopped
-    ''' through its own routine, and names not listed are ignored.
-    ''' </summary>
-    Sub CloseImagingSoftware(ByVal handle As Integer, ByVal v8Hybrid As Boolean, ByVal idx As Integer) Implements BusinessLogic.Interfaces.IClassicService.CloseImagingSoftware
-        Dim Name As String = GlbXRayLink(0).Name
-        Select Case Name
-            Case XRayLinkName(5)
-                StoppDigident()
-
-            Case XRayLinkName(10)
-                Dimaxis.SendMessage(handle, "X")
-
-            Case XRayLinkName(14)
-                VisiQuick.VQMessage(handle, "X", True)
-
-            Case XRayLinkName(3)
-                CDR.SendMessage(handle, v8Hybrid, "X")
-
-            Case XRayLinkName(8)
-                clsDentalEye2.SendMessage(handle, True, "X")
-        End Select
-    End Sub
-
-    ''' <summary>
-    ''' Starts StartNorrador with the window handle and the hybrid flag. Errors are shown, not thrown.
-    ''' </summary>
-    Sub OpenImagingSoftware(ByVal handle As Integer, ByVal v8Hybrid As Boolean, ByVal idx As Integer) Implements BusinessLogic.Interfaces.IClassicService.OpenImagingSoftware
-        Try
-            StartNorrador(handle, 0, v8Hybrid, "", True)
-        Catch ex As System.Exception
-            VisErr(ex)
-        End Try
-    End Sub
-
-    Function GetDentalCompensationSumTVR2008(ByVal ingKarens As Double, ByVal karens As Double) As Double Implements BusinessLogic.Interfaces.IClassicService.GetDentalCompensationSumTVR2008
-        Return GetCompensationSumTVR2008(ingKarens, karens)
-    End Function
-
     ''' <summary>
     ''' Wrapper over RollBackTVR, with the arguments passed in the same order.
     ''' </summary>

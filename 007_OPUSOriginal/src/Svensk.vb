@@ -440,4 +440,157 @@ Partial Public Module Svensk
         Return True
 
     End Function
+
+    ''' <summary>
+    ''' The ATB amount is taken off karens before the bands are applied.
+    ''' </summary>
+    Public Function GetCompensationSumTVR2008(ByVal ingKarens As Double, ByVal karens As Double, ByVal ATBUsageAmount As Double) As Double
+        Return GetCompensationSumTVR2008(ingKarens, karens - ATBUsageAmount)
+    End Function
+
+    ''' <summary>
+    ''' Gets the specified journal record and calculates the high cost amount. Loops all previous journal record
+    ''' and finds the last high cost compensation. Returns the total sum of the journal to save in the FKHon2, used
+    ''' in both TVRBas and TVRBasProt65.
+    ''' </summary>
+    ''' <param name="_dsRecord">The _ds record.</param>
+    ''' <param name="recordID">The record ID.</param>
+    ''' <returns></returns>
+    ''' <remarks>Calculation from MDS</remarks>
+    Public Function CalculateTotalHighCostAmount(ByVal _dsRecord As DataSet, ByVal recordID As Integer) As Decimal
+        Dim result As Decimal
+        Dim totalValue As Decimal = 0
+        Dim totalHighCostCompensation As Decimal = 0
+
+        Dim kod As Integer = 0
+        For Each row As DataRow In _dsRecord.Tables("Journal").Rows
+            If recordID = DataKonv.IkkeNullTall(row("ID")) Then
+                totalHighCostCompensation = Convert.ToDecimal(GetCompensationSumTVR2008(CDbl(totalValue), OPUS.General.Functions.NotDBNullDouble(row("FKHon2"))))
+                result = totalHighCostCompensation
+                Exit For
+            End If
+
+            kod = CInt(DataKonv.IkkeNullTall(row("Kode")))
+            Select Case kod
+                Case 1300
+                    totalValue = 0
+                Case 1402
+                    'ta refhon
+                    totalValue += OPUS.General.Functions.NotDBNullDecimal(row("RefHon"))
+                Case Else
+                    totalValue += OPUS.General.Functions.NotDBNullDecimal(row("FKHon2"))
+            End Select
+        Next
+        Return totalHighCostCompensation
+    End Function
+
+    ''' <summary>
+    ''' Returns the sum in compensation the patient is entitled to for given carence (egenavgift) and Delsumma.
+    ''' First carence (ingående karens) is checked to see if any of it should be filled until na nedre ersankningsgrans, then
+    ''' the incoming carence is checked against the upper compensationgrans and finally the rest of the incoming 
+    ''' and/or outgoing carence is checked to see if both should be filled against each other.
+    ''' </summary>
+    ''' <param name="ingKarens"></param>
+    ''' <param name="karens"></param>
+    ''' <returns></returns>
+    Public Function GetCompensationSumTVR2008(ByVal ingKarens As Double, ByVal karens As Double) As Double
+        Dim nedreErsankningsGrans As Double = -1
+        Dim ovreErsankningsGrans As Double = -1
+
+        Dim objpat As PatientHandler = OpusGlobal.Instance.ActiveCustomerHandler()
+        Dim objfkpat = objpat.FkPatientData
+
+        nedreErsankningsGrans = GetLowerCompensationLimit()
+
+        ovreErsankningsGrans = GetUpperCompensationLimit()
+
+        If ingKarens < 0 Then ingKarens = 0
+
+        ' Calculate how much of the patients carence are over the upper limit.
+        Dim minafakturerasOvreGrans As Double = ingKarens - ovreErsankningsGrans
+        If minafakturerasOvreGrans < 0 Then minafakturerasOvreGrans = 0
+        Dim förErsattningsBar As Double = ingKarens - nedreErsankningsGrans - minafakturerasOvreGrans
+        If förErsattningsBar < 0 Then förErsattningsBar = 0
+        ' Fullt ersättningsbart carens är det som blir kvar av inkommande carens
+        Dim fulltErsattningsBar As Double = ingKarens - förErsattningsBar - minafakturerasOvreGrans
+
+        Dim fulltErsAntal As Double = 0
+        Dim fulltErsAvdrag As Double
+        Dim fulltErsErsattning As Double
+        Dim outgoingFörErsattningsBar As Double
+        Dim outgoingFulltErsDelta As Double
+        Dim ersattningsGillandeKarens As Double = karens
+        If karens >= 0 Then
+
+            ' Start with checking nedre ersankningsgrans
+            If fulltErsattningsBar < nedreErsankningsGrans Then
+                outgoingFörErsattningsBar = karens + fulltErsattningsBar - nedreErsankningsGrans
+
+                If outgoingFörErsattningsBar > 0 Then
+                    fulltErsAvdrag = karens - outgoingFörErsattningsBar
+                Else
+                    fulltErsAvdrag = karens
+                End If
+
+                ersattningsGillandeKarens = ersattningsGillandeKarens - fulltErsAvdrag
+            End If
+
+            ' Now check upper ersankningsgrans
+            If förErsattningsBar < ovreErsankningsGrans - nedreErsankningsGrans Then
+                outgoingFulltErsDelta = ersattningsGillandeKarens + förErsattningsBar - (ovreErsankningsGrans - nedreErsankningsGrans)
+
+                If outgoingFulltErsDelta > 0 Then
+                    fulltErsAntal = ersattningsGillandeKarens - outgoingFulltErsDelta
+                Else
+                    fulltErsAntal = ersattningsGillandeKarens
+                End If
+
+                ersattningsGillandeKarens = ersattningsGillandeKarens - fulltErsAntal
+            End If
+
+            If ersattningsGillandeKarens <> 0 Then
+                fulltErsErsattning = ersattningsGillandeKarens
+            End If
+
+            If minafakturerasOvreGrans * -1 > fulltErsErsattning Then
+                fulltErsErsattning = minafakturerasOvreGrans * -1
+            End If
+
+        Else ' These should not happen, but just in case.
+            If minafakturerasOvreGrans > 0 Then ' första karensdelen över den övre gränsen
+                If minafakturerasOvreGrans < ersattningsGillandeKarens * -1 Then
+                    fulltErsErsattning = minafakturerasOvreGrans * -1
+                Else
+                    fulltErsErsattning = ersattningsGillandeKarens
+                End If
+
+                ersattningsGillandeKarens = ersattningsGillandeKarens - fulltErsErsattning
+            End If
+            If förErsattningsBar > 0 And ersattningsGillandeKarens < 0 Then ' fullt ers karens
+                If förErsattningsBar < ersattningsGillandeKarens * -1 Then
+                    fulltErsAntal = förErsattningsBar * -1
+                Else
+                    fulltErsAntal = ersattningsGillandeKarens
+                End If
+
+                ersattningsGillandeKarens = ersattningsGillandeKarens - fulltErsAntal
+            End If
+
+            If fulltErsattningsBar > 0 And ersattningsGillandeKarens < 0 Then ' förersätts - gällande karens
+                If fulltErsattningsBar < ersattningsGillandeKarens * -1 Then
+                    fulltErsAvdrag = fulltErsattningsBar * -1
+                Else
+                    fulltErsAvdrag = ersattningsGillandeKarens
+                End If
+
+                ersattningsGillandeKarens = ersattningsGillandeKarens - fulltErsAvdrag
+            End If
+        End If
+
+        Dim result As Double = fulltErsAntal * 0.5 + fulltErsErsattning * 0.85
+
+        ' Math.Round without a MidpointRounding argument rounds halves to even.
+        Return Math.Round(result, 2)
+    End Function
+
 End Module

@@ -61,4 +61,50 @@ Partial Friend Class frmNOTrygdRegning
 	
 	
 	
+
+	Private Sub cmdGetICD10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGetICD10.Click
+		' The diagnosis picker returns the diagnosis text in GLBString and the ICD-10 code in
+		' GLBString2.
+		Dim frm_VelgDiagnose_definst As New frm_VelgDiagnose
+		' Cleared first so values left over from an earlier dialog are not mistaken for a
+		' selection.
+		GLBString = ""
+		GLBString2 = ""
+		frm_VelgDiagnose_definst.ShowDialog()
+		' Both must be non-empty. A pick with only one part leaves both boxes as they were.
+		If GLBString <> "" And GLBString2 <> "" Then
+			' ICDUpdate is False only while both boxes are written from the picker, so code
+			' checking it can tell this fill apart from typing.
+			ICDUpdate = False
+            txtDiagnose.Text = GLBString
+            txtICD10.Text = GLBString2
+			ICDUpdate = True
+		End If
+		' Cleared again so the next reader of these globals does not see this pick.
+		GLBString = ""
+		GLBString2 = ""
+	End Sub
+
+	Private Sub cmdTidlKommune_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTidlKommune.Click
+		Dim frm As frmSelect
+		Dim KommuneID As Integer
+		Dim sKommuneID, sKommuneName As String
+		
+		frm = New frmSelect
+		frm.Text = "Hent kommune"
+		frm.ShowDialog()
+		KommuneID = frm.SelectedID
+		sKommuneName = frm.SelectedName
+		If KommuneID > 0 Then
+            ' Pads the municipality number to four digits, e.g. 301 becomes "0301", to match the
+            ' Kommunekode format.
+            sKommuneID = Microsoft.VisualBasic.Compatibility.VB6.Format(CStr(KommuneID), "0000", FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+            ' LIKE without wildcards matches the code exactly. DISTINCT is there because many
+            ' postal-address rows share one municipality code. The name shown always comes from
+            ' this lookup, not from the picker.
+            sKommuneName = DataKonv.IkkeNull(sqlGet("SELECT DISTINCT Kommunenavn FROM Postadresseregister WHERE Kommunekode LIKE '" & sKommuneID & "'", True, Nothing))
+            txtTidlKommune.Text = sKommuneName
+		End If
+	End Sub
+
 End Class

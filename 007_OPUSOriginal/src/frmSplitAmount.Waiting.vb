@@ -5,7 +5,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General
 Imports Rallavik.AutoReader.modDividePayment
 
-Partial Structure ColType
+Partial Class frmSplitAmount
     Private Sub RegFaktBet(ByRef dblAmount As Double)
         On Error GoTo RegFaktBet_Error
 
@@ -261,4 +261,4 @@ RegFaktBet_Error:
         End Try
     End Sub
 
-End Structure
+End Class

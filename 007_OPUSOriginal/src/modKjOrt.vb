@@ -880,4 +880,98 @@ ERR_Renamed:
 
     End Sub
 
+
+    Public Sub PrintTilbakeMeldF(sStr As String)
+
+        Dim lR As rptKjOrtTilbakemeld
+        Dim rsT As ADODB.Recordset
+
+        On Error Resume Next
+        lR = New rptKjOrtTilbakemeld
+        With lR
+            WkrPrint.IniWorker(objWkr.ID, objWkr.RID)
+
+            .C1.Text = WkrPrint.PrintLine_Renamed(1)
+            .C2.Text = WkrPrint.PrintLine_Renamed(2)
+            .C3.Text = WkrPrint.PrintLine_Renamed(3)
+            .C4.Text = WkrPrint.PrintLine_Renamed(4)
+            .C5.Text = WkrPrint.PrintLine_Renamed(5)
+            .C6.Text = WkrPrint.PrintLine_Renamed(6)
+
+            .fldTekst.Text = sStr
+
+            Dim tmpct As OPUS.Data.Main.ICustomerSimple = PasVelgSimple(objPas.ActorID).DataSimple
+            Dim tmppat As OPUS.Data.Main.IPatientSimple = tmpct
+
+            ' TFS69441
+            If (tmpct.EconomicResp_ID > 0 AndAlso tmpct.EconomicResp_ID = tmppat.Guardian1ActorID) Then
+                .S1.Text = tmppat.Guardian1DisplayedName
+                .S2.Text = tmppat.Guardian1Address1
+                .S3.Text = tmppat.Guardian1Address2
+                .S4.Text = DataKonv.settPostNr(tmppat.Guardian1PostalCode) & tmppat.Guardian1City
+            ElseIf (tmpct.EconomicResp_ID > 0 AndAlso tmpct.EconomicResp_ID = tmppat.Guardian2ActorID) Then
+                .S1.Text = tmppat.Guardian2DisplayedName
+                .S2.Text = tmppat.Guardian2Address1
+                .S3.Text = tmppat.Guardian2Address2
+                .S4.Text = DataKonv.settPostNr(tmppat.Guardian2PostalCode) & tmppat.Guardian2City
+            Else
+                .S1.Text = tmpct.DisplayedName
+                .S2.Text = tmpct.Address1
+                .S3.Text = tmpct.Address2
+                .S4.Text = DataKonv.settPostNr(tmpct.PostalCode) & tmpct.City
+            End If
+            ' END TFS69441
+
+            .lblForfall.Text = VB6.LoadResString(9)
+            .lblPasientnr.Text = VB6.LoadResString(11)
+            If IsDate(objPas.PasFDato) Then
+                ' DateDiff in years counts calendar-year changes, not birthdays, so a patient
+                ' turning 18 later this year already gets the adult header. A missing birth date
+                ' also gives the adult header.
+                If DateDiff(DateInterval.Year, objPas.PasFDato, Now) >= 18 Then
+                    .lblHeader.Text = VB6.LoadResString(9349)
+                Else
+                    .lblHeader.Text = VB6.LoadResString(6352)
+                End If
+            Else
+                .lblHeader.Text = VB6.LoadResString(9349)
+            End If
+
+            .Label1.Text = VB6.LoadResString(1134)
+            .Label2.Text = VB6.LoadResString(1135)
+            .Label3.Text = VB6.LoadResString(1136)
+
+            .Label14.Text = VB6.LoadResString(1137)
+            .Label12.Text = VB6.LoadResString(1138)
+
+            .Tekst.Text = HentRapportTekst(203)
+
+            .Logo.Image = WkrPrint.LogoType
+            .Dato.Text = Format(Now, "Short Date")
+            .Pasientnr.Text = objPas.Code1
+
+            .PNavn.Text = objPas.PasFNavn & " " & objPas.PasENavn
+            If Not IsDBNull(objPas.PasAdr1) Then .PAdr1.Text = objPas.PasAdr1
+            If Not IsDBNull(objPas.PasAdr2) Then .PAdr2.Text = objPas.PasAdr2
+            If Not IsDBNull(objPas.PasPostNr) Then .PPost.Text = objPas.PasPostNr
+            .PSted.Text = objPas.PasPostSted
+            If Not IsDBNull(objPas.PasTlfArbeid) Then .Telefon.Text = objPas.PasTlfArbeid
+
+            .Kommune.Text = Norsk.FinnKommune(objPas.PasPostNr)
+
+            If objPas.PasFDato > Nothing Then
+                Select Case OpusLang
+                    Case 1, 4
+                        .FDato.Text = PASIENT.CreatePersonalNumber(objPas.PasFDato, objPas.PasPersNr, True, True)
+                    Case Else
+                        .FDato.Text = objPas.PasFDato
+                End Select
+            End If
+            .wrkNavn.Text = objWkr.WkrFullName
+
+            OPUS.UI.General.PrintUI.PrintReport(lR, OPUS.UI.General.PrintType.Laser)
+        End With
+
+    End Sub
+
 End Module

@@ -18,12 +18,9 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetOutstandingSurvey(bool isStartedFromElderix);
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
-        double GetDentalCompensationSumTVR2008(double ingKarens, double karens);
         void OpenPeriodontal(bool deleted);
         System.Windows.Forms.Form GetCfgAccLinkForm();
         System.Windows.Forms.Form GetCfgDigitalNorradorForm();
-        void OpenImagingSoftware(int handle, bool v8Hybrid, int idx);
-        void CloseImagingSoftware(int handle, bool v8Hybrid, int idx);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         bool OKToOpenBalance(short loadType);
@@ -32,10 +29,8 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetListEpikrisForm();
         System.Windows.Forms.Form GetRptTHDForm();
         System.Windows.Forms.Form GetTHDataForm();
-        void PrintIA130008();
         void PrintIA050612();
         void PrintIA050620();
-        void PrintIA050620_09();
         void PrintIA050614();
         void PrintIA050616();
         void PrintIA050618();
@@ -44,7 +39,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA050622_10();
         void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
-        System.Windows.Forms.Form GetSESubscriptionForm();
         void ExportDG();
         void OpenAuditAdminDB();
         void OpenQueryAdminDB();

@@ -3,7 +3,8 @@
 // the others after a re-check of 007's left-out Service pieces, s4-sweep7; s5-frm7: the setup and survey forms frmTimepriser,
 // CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt,
 // frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd; s6-f2:
-// frmSnomedToothHealthStatus and the tooth count CheckToothHelathInfoByPatientID).
+// frmSnomedToothHealthStatus and the tooth count CheckToothHelathInfoByPatientID; s6-e4, the sweep of 007's left-out Service
+// pieces: x).
 namespace OPUS.BusinessLogic.Interfaces
 {
     public partial interface IClassicService
@@ -43,5 +44,11 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetCfgTrRefForm();
         void CheckToothHelathInfoByPatientID(int PID, System.DateTime Dato1, System.DateTime Dato2, object FDato, ref int ParST, ref int ParDT, ref int ParMT, ref int ParFT, ref int ParAPROX, ref int ParAPROXD1D2, ref int ParDECFL, ref int ParDECT, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD0, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD1, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD2, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD3, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD4, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD5, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD6, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParIMPLANTATER, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParSS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParDS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParMS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParFS, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParD_APROX, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParF_APROX, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue((short)0)] ref short GrenseMT, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParFissur67T, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int ParErosjonPermT);
         System.Windows.Forms.Form GetFrmSnomedToothHealthStatus();
+        double GetDentalCompensationSumTVR2008(double ingKarens, double karens);
+        void OpenImagingSoftware(int handle, bool v8Hybrid, int idx);
+        void CloseImagingSoftware(int handle, bool v8Hybrid, int idx);
+        void PrintIA130008();
+        void PrintIA050620_09();
+        System.Windows.Forms.Form GetSESubscriptionForm();
     }
 }
