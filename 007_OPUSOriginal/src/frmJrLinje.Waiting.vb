@@ -3540,16 +3540,6 @@ _errHand:
             VisErr(Me, ex, "frmJrLinje.SettAvListe")
         End Try
     End Sub
-
-    Private Function GetSv3ConnectableUsItems() As List(Of String)
-        ' The web service is called only while the cached list is empty, so an empty result is
-        ' fetched again on the next call.
-        If sv3ConnectableUsItems.Count = 0 Then
-            sv3ConnectableUsItems = OpusGlobal.Instance.DentalWebService.GetSv3ConnectableUsItems
-        End If
-        Return sv3ConnectableUsItems
-    End Function
-
     ''' <summary>
     ''' Set all time price items.
     ''' </summary>
@@ -5094,24 +5084,6 @@ CancelSave:
             ErrMod.VisErr(Me, exc, "frmJrLinje.pbVisForhåndslagring_Click")
         End Try
     End Sub
-
-    ''' <summary>
-    ''' Kela option 2 requires the internal code to be in the list from the web service. Option 3
-    ''' requires group 26200 or 27500 and an internal code starting with "7P" or "8P". Math.Min
-    ''' keeps Substring valid for codes shorter than two characters, and an empty code gives "",
-    ''' which never matches.
-    ''' </summary>
-    Private Function ShowSv3ConnectGroupBox() As Boolean
-        If _optFiKela_2.Checked Then
-            Return GetSv3ConnectableUsItems().Contains(txtInternalCode.Text)
-        ElseIf _optFiKela_3.Checked Then
-            Dim sInternalCodeStart As String = txtInternalCode.Text.Substring(0, Math.Min(2, txtInternalCode.Text.Length))
-            Return (GrpCode = 26200 OrElse GrpCode = 27500) AndAlso (sInternalCodeStart = "7P" OrElse sInternalCodeStart = "8P")
-        Else
-            Return False
-        End If
-    End Function
-
 	Private Sub cboPricelist_SelectedIndexChanged(sender As Object, e As EventArgs)
 
 		If Not bFormLoaded Then

@@ -4,7 +4,7 @@
 // CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, Avtrykk, frm_BehGrupper, frmPasientStat, frmTannlegevakt,
 // frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose; s6-f: frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd; s6-f2:
 // frmSnomedToothHealthStatus and the tooth count CheckToothHelathInfoByPatientID; s6-e4, the sweep of 007's left-out Service
-// pieces: x).
+// pieces: GetSESubscriptionForm, the IA130008/IA050620_09 prints, the imaging calls, GetDentalCompensationSumTVR2008).
 namespace OPUS.BusinessLogic.Interfaces
 {
     public partial interface IClassicService
