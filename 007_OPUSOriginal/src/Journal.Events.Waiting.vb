@@ -5,6 +5,7 @@ Option Explicit On
 ' ShowRightClickMenu (Permission.ElderixDoChangeJournal), cmdStart_Action, ResizeXrayPanel, UpgradeSupport.CheckPassword, VisTenner, MotEpikrise_Click/OpenReceivedReferal
 ' (frmMottaHenvisning), the remittance and dialogue members (RemittanceFormModesEnum, DialogueStatusEnum members),
 ' and frm_rptJournal (stands nowhere).
+' Re-checked s6-e4 (UpgradeSupport.CheckPassword builds now): each handler waits for InitNyJrLn, VelgFraBase, RefreshAfterNewLine (VisTenner), MotEpikrise_Click, OpenReceivedReferal, the remittance/dialogue members, cmdStart_Action, ResizeXrayPanel, ShowRightClickMenu or frm_rptJournal.
 Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase

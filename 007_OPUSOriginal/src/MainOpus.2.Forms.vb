@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of MainOpus.2.vb; they wait for the forms/reports Avtrykk, InngGiro2, frmOmsetn (issues 14, 15); members of left-out code ComputerID, PrintCAT, PrintInvoice, PrintKvitteringIs, PrintMiniCAT, PrintMiniKvittering, PrintMiniKvitteringIs; what stands nowhere: DoRefreshDentalForms.
+' Re-checked s6-e4 (the receipt prints PrintKvitteringIs/PrintMiniKvittering/PrintMiniKvitteringIs build now): StartBetaling waits for frmFaktKont, StartDagsoppgjør for frmOmsetn, LagKvittering for PrintSKvitto.
 Imports OPUS.UI.General
 Imports OPUS.Global
 
