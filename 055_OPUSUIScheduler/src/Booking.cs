@@ -22,7 +22,6 @@ namespace OPUS.UI.Scheduler
             AppointmentAll = 2
         }
 
-        Periods _periods;
         Treatments _treatments = new Treatments();
 
         public Booking()
@@ -105,11 +104,6 @@ namespace OPUS.UI.Scheduler
         public string EmployeeNo { get; set; }
         public Patient Patient { get; set; }
 
-        public Periods Periods
-        {
-            get { return _periods; }
-        }
-
         public Treatments Treatments
         {
             get { return _treatments; }
@@ -120,7 +114,6 @@ namespace OPUS.UI.Scheduler
         public int BookingCode { get; set; }
         public int BookingModel_ID { get; set; }
         public int BookingHistoryNewBookingID { get; set; }
-        public long? OriginalBookingID { get; set; }
         public long? OldBookingID { get; set; }
         public short ValidFor { get; set; }
         public bool IsAvailable { get; set; } = true;

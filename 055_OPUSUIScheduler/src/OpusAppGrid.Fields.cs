@@ -69,6 +69,7 @@ namespace OPUS.UI.Scheduler
         private bool _displayToolTipColumnDates = true;
         private bool _displayToolTipColumnHeaderDates = true;
         private bool _displayToolTipTime = true;
+        private eColorToDisplay _colorToDisplay;
         private UIScheduler _objUI;
 
         private Cursor MyNormalCursor = Cursors.Default;
@@ -178,6 +179,51 @@ namespace OPUS.UI.Scheduler
         {
             get { return _displayColumnFooter; }
             set { _displayColumnFooter = value; }
+        }
+
+        // Other versions' names over the same fields, as frmBooking's InitializeComponent and IniAppGrid set them.
+        public bool DisplayColumnHeader
+        {
+            get { return _displayColumnHeader; }
+            set { _displayColumnHeader = value; }
+        }
+
+        public bool DisplayToolTipColumn
+        {
+            get { return _displayToolTipColumn; }
+            set { _displayToolTipColumn = value; }
+        }
+
+        public bool DisplayToolTipColumnDates
+        {
+            get { return _displayToolTipColumnDates; }
+            set { _displayToolTipColumnDates = value; }
+        }
+
+        public bool DisplayToolTipColumnHeaderDates
+        {
+            get { return _displayToolTipColumnHeaderDates; }
+            set { _displayToolTipColumnHeaderDates = value; }
+        }
+
+        public bool DisplayToolTipTime
+        {
+            get { return _displayToolTipTime; }
+            set { _displayToolTipTime = value; }
+        }
+
+        /// <summary>The row height choice that the layout reads (height1 ... heightAuto).</summary>
+        public eRowHeight RowHeight
+        {
+            get { return _rowHeightIndex; }
+            set { _rowHeightIndex = value; }
+        }
+
+        /// <summary>The planner's colouring of bookings (SchedulerUI's IniPlannerSettings and frmBooking set it).</summary>
+        public eColorToDisplay ColorToDisplay
+        {
+            get { return _colorToDisplay; }
+            set { _colorToDisplay = value; }
         }
 
         public bool DisplayTimeLine

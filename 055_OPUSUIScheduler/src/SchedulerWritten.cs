@@ -91,6 +91,15 @@ namespace OPUS.UI.Scheduler
         CanceledClinic = 7
     }
 
+    // A resource's type (Resource.ResourceType) as frmBooking compares it: its other pieces test the same
+    // conditions as "ResourceType < 2" and "ResourceType > 1", so the treatment room is 1 and the assistant
+    // room 2. New: no other name stands in the first commit.
+    public enum ResourceType
+    {
+        TreatmentRoom = 1,
+        AssistantRoom = 2
+    }
+
     // The planner's colouring of bookings (Planner.Colour; SchedulerUI.5 shows the stored value 5 as the
     // default). The values are new: no SQL or seed data of the first commit names them.
     public enum eColorToDisplay

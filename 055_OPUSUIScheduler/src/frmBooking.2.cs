@@ -294,75 +294,6 @@ namespace OPUS.UI.Scheduler
             _loadingData = false;
         }
 
-        private void cmdOK_Click(object sender, System.EventArgs e)
-        {
-            if (Save())
-            {
-                // When a patient list still has entries, the dialog stays open and moves on to the
-                // next free block for the next patient instead of closing.
-                if (GetNextPatient() == false)
-                {
-                    DialogResult = DialogResult.OK;
-                    Close();
-                }
-                else
-                {
-                    cmdNextFree_Click(sender, e);
-                }
-            }
-
-
-        }
-
-        private void CreateSMS(long newBookingID, bool createQS, bool deleteQS)
-        {
-            // When both flags are set, the quick-call entry is deleted and then created again, so
-            // the waiting list ends up with exactly one fresh entry.
-            if (createQS && deleteQS)
-            {
-                OpusGlobal.Instance().SchedulerWebService.DeleteQuickCallSystemFromWaitingListByBookingID(newBookingID, false);
-                objUI.SetToWaitingList(newBookingID, eWatchList.QuickCallSystem, false, "", _dsBooking);
-            }
-            else if (createQS)
-            {
-                objUI.SetToWaitingList(newBookingID, eWatchList.QuickCallSystem, false, "", _dsBooking);
-            }
-            else if (deleteQS)
-            {
-                OpusGlobal.Instance().SchedulerWebService.DeleteQuickCallSystemFromWaitingListByBookingID(newBookingID, false);
-            }
-
-            if (_objSMS.TestSMS() == SMS_State.Working
-                && _validSMS && _smsArray.Count > 0)
-            {
-                bool changeSMS = false;
-                foreach (DataSMS dataSms in _smsArray)
-                {
-                    if (dataSms.SMSDirty)
-                        changeSMS = true;
-                }
-
-                // SMS are processed when the reminder box is unchecked, so that deletions are
-                // carried through, or when something changed and the service state is OK. If the
-                // service has failed, dirty messages are marked for deletion and processed
-                // instead.
-                if (!chkSMS.Checked || (changeSMS && _objSMS.IsServiceStateOK(_booking.BusinessID, true)))
-                {
-                    ProcessSMSInBooking(newBookingID);
-                }
-                else if (_objSMS.IsFailed == true)
-                {
-                    foreach (DataSMS sms in _smsArray)
-                    {
-                        if (sms.SMSDirty)
-                            sms.Delete = true;
-                    }
-
-                    ProcessSMSInBooking(newBookingID);
-                }
-            }
-        }
-
         private void ProcessSMSInBooking(long newBookingID)
         {
             foreach (DataSMS sms in _smsArray)
@@ -432,28 +363,6 @@ namespace OPUS.UI.Scheduler
                         }
                     }
                 }
-            }
-        }
-
-        private void cmdDelete_Click(object sender, System.EventArgs e)
-        {
-            this.Delete();
-        }
-
-        private void Delete()
-        {
-            try
-            {
-                if (objUI.DeleteBooking(this, _booking, _dsBooking, false))
-                {
-                    this.SetModified(false);
-                    this.DialogResult = DialogResult.OK;
-                    this.Close();
-                }
-            }
-            catch (Exception ex)
-            {
-                this.HandleError(ex);
             }
         }
 
@@ -814,96 +723,6 @@ namespace OPUS.UI.Scheduler
                     this.UpdateWarningStrip();
                 }
             }
-            catch (Exception ex)
-            {
-                this.HandleError(ex);
-            }
-        }
-
-        private void cmdGetPatient_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                bool enableRemoval = false;
-                // The list and its position are reset first; each button handler may fill _list,
-                // and an empty or null list switches list mode off again.
-                this._list = null;
-                this._listPos = -1;
-
-                Button button = (Button)sender;
-
-                if (button == this.cmdNewPatient)
-                {
-                    this.cmdNewPatientClick();
-                    // Only the waiting list allows the patient to be removed from the list
-                    // afterwards.
-                    this._patientListType = OpusPatientListType.None;
-                }
-                else if (button == this.cmdWaitinglist)
-                {
-                    this.cmdWaitingListClick();
-                    enableRemoval = true;
-                    this._patientListType = OpusPatientListType.WaitingList;
-                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveWaiting;
-                }
-                else if (button == this.cmdCancelled)
-                {
-                    this.cmdCancelledClick();
-                    this._patientListType = OpusPatientListType.Cancelled;
-                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveCancelled;
-                }
-                else if (button == this.cmdAbsentee)
-                {
-                    this.cmdAbsenteeClick();
-                    this._patientListType = OpusPatientListType.Absentee;
-                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
-                }
-                else if (button == this.cmdQuickCall)
-                {
-                    this.cmdQuickCallClick();
-                    this._patientListType = OpusPatientListType.QuickCall;
-                    // The quick-call, planned-treatment and control lists reuse the absentee
-                    // removal text, although removal stays hidden for them.
-                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
-                }
-                else if (button == this.cmdPlannedTreatment)
-                {
-                    this.cmdPlannedTreatmentClick();
-                    this._patientListType = OpusPatientListType.PlannedTreatment;
-                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
-                }
-                else if (button == this.cmdList)
-                {
-                    this.cmdControlListClick();
-                    this._patientListType = OpusPatientListType.ControlList;
-                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
-                }
-
-                if (this._patientListType != OpusPatientListType.None)
-                {
-                    if (this._list != null)
-                    {
-                        if (this._list.Count == 0)
-                        {
-                            enableRemoval = false;
-                            this._patientListType = OpusPatientListType.None;
-                        }
-                        else
-                        {
-                            this.GetNextPatient();
-                        }
-                    }
-                    else
-                    {
-                        enableRemoval = false;
-                        this._patientListType = OpusPatientListType.None;
-                    }
-                }
-
-                chkRemoveFromList.Visible = enableRemoval;
-                cmdUndo.Enabled = enableRemoval;
-            }
-
             catch (Exception ex)
             {
                 this.HandleError(ex);

@@ -512,7 +512,7 @@ namespace OPUS.UI.Scheduler
 		/// the string runs past the current length, and it is cut back to the string length at the
 		/// end when the string is shorter.
 		/// </summary>
-		public void PrideChanged(bool changeDuration)
+		public void PrideChanged(bool changeDuration = false)
 		{
 			if(!_loadingData)
 			{

@@ -54,18 +54,6 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        public void PreDefBookingText(object sender, EventArgs e)
-        {
-            try
-            {
-                frmPreDefBookingText frm = new frmPreDefBookingText();
-                frm.ShowDialog(this);
-            }
-            catch (Exception Ex)
-            {
-                this.HandleError(Ex);
-            }
-        }
         #region Private Methods
 
         private void RefreshPatientInfo()

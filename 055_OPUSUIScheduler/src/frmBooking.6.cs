@@ -14,6 +14,7 @@ using OPUS.Data.Main;
 // stands nowhere: using OPUS.BusinessLogic.Calculators.WorkingHours;
 // stands nowhere: using OPUS.BusinessLogic.Caching.Settings;
 using DataDynamics.ActiveReports;
+using Label = System.Windows.Forms.Label; // the warning strip's labels are the form's, not the report engine's
 using OPUS.BusinessLogic.Controllers;
 using OPUS.UI.Scheduler.Reports;
 using OPUS.General;
@@ -412,47 +413,6 @@ namespace OPUS.UI.Scheduler
                 }
             }
         #endregion
-
-        private void printBooking(List<Int64> bID)
-        {
-            DataSet dst = null;
-            ActiveReport r = null;
-            string overskrift = "";
-            string tekst = "";
-
-            // Danish Opus installs read report text type 100 for the active business; all others
-            // read type 101, using the business ID only when company-specific texts are enabled
-            // and 0 otherwise.
-            if (OpusGlobal.Instance().App.MinorType == MinorApplicationType.Opus && 
-                OpusGlobal.Instance().App.Country == OpusCountry.dk)
-            {
-                dst = OpusGlobal.Instance().MainWebService.GetReportTexts(OpusGlobal.Instance().ActiveBusiness.BLID, 100);
-            }
-            else
-            {
-                int BusinessUnitID = OpusGlobal.Instance().ActiveBusiness.UseCompanySpecificReportTexts ? OpusGlobal.Instance().ActiveBusiness.BLID : 0;
-
-                dst = OpusGlobal.Instance().MainWebService.GetReportTexts(BusinessUnitID, 101);
-            }
-
-            // Heading and text stay empty when no report text row exists.
-            if (dst.Tables["rptTekster"].Rows.Count > 0)
-            {
-                overskrift = Functions.NotDBNullString(dst.Tables["rptTekster"].Rows[0]["Overskrift"]);
-                tekst = tekst = Functions.NotDBNullString(dst.Tables["rptTekster"].Rows[0]["Tekst"]);
-            }
-
-            DataSet dsData = OpusGlobal.Instance().SchedulerWebService.GetBookingsForRecallCard(bID);
-
-            // The user's print setting decides between the mini appointment card and the full
-            // recall card.
-            if (PrintUI.PrintMiniAppmtCard())
-                r = new rptMiniAppmtCard(dsData, overskrift, tekst);
-            else
-                r = new rptRecallCard(dsData, "Booking", false, false, overskrift, tekst);
-
-            PrintUI.PrintReport(r, PrintType.Print);
-        }
 
         private void listViewBookingCategory_SelectedIndexChanged(object sender, EventArgs e)
         {

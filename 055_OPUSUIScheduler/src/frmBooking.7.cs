@@ -454,7 +454,6 @@ namespace OPUS.UI.Scheduler
             this.cmdDelete.Size = new System.Drawing.Size(32, 32);
             this.cmdDelete.TabIndex = 17;
             this.cmdDelete.UseVisualStyleBackColor = false;
-            this.cmdDelete.Click += new System.EventHandler(this.cmdDelete_Click);
             // 
             // cmdCancel
             // 
@@ -548,7 +547,6 @@ namespace OPUS.UI.Scheduler
             this.cmdWaitinglist.Size = new System.Drawing.Size(31, 23);
             this.cmdWaitinglist.TabIndex = 23;
             this.cmdWaitinglist.Text = "W";
-            this.cmdWaitinglist.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // cmdNewPatient
             // 
@@ -559,7 +557,6 @@ namespace OPUS.UI.Scheduler
             this.cmdNewPatient.Size = new System.Drawing.Size(82, 23);
             this.cmdNewPatient.TabIndex = 22;
             this.cmdNewPatient.Text = "New patient...";
-            this.cmdNewPatient.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // cmdAppText
             // 
@@ -573,7 +570,6 @@ namespace OPUS.UI.Scheduler
             this.cmdAppText.TabIndex = 21;
             this.cmdAppText.Text = "Appmt. texts...";
             this.cmdAppText.UseVisualStyleBackColor = false;
-            this.cmdAppText.Click += new System.EventHandler(this.PreDefBookingText);
             // 
             // cmdCancelled
             // 
@@ -584,7 +580,6 @@ namespace OPUS.UI.Scheduler
             this.cmdCancelled.Size = new System.Drawing.Size(31, 23);
             this.cmdCancelled.TabIndex = 25;
             this.cmdCancelled.Text = "C";
-            this.cmdCancelled.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // cmdAbsentee
             // 
@@ -595,7 +590,6 @@ namespace OPUS.UI.Scheduler
             this.cmdAbsentee.Size = new System.Drawing.Size(31, 23);
             this.cmdAbsentee.TabIndex = 24;
             this.cmdAbsentee.Text = "A";
-            this.cmdAbsentee.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // grpPatient
             // 
@@ -642,7 +636,6 @@ namespace OPUS.UI.Scheduler
             this.cmdPlannedTreatment.Size = new System.Drawing.Size(31, 23);
             this.cmdPlannedTreatment.TabIndex = 29;
             this.cmdPlannedTreatment.Text = "PT";
-            this.cmdPlannedTreatment.Click += new System.EventHandler(this.cmdGetPatient_Click);
             this.cmdPlannedTreatment.Visible = false;
             // 
             // chkChangeInWeb
@@ -665,7 +658,6 @@ namespace OPUS.UI.Scheduler
             this.cmdList.Size = new System.Drawing.Size(91, 23);
             this.cmdList.TabIndex = 28;
             this.cmdList.Text = "Bevakningslista";
-            this.cmdList.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // cmdQuickCall
             // 
@@ -676,7 +668,6 @@ namespace OPUS.UI.Scheduler
             this.cmdQuickCall.Size = new System.Drawing.Size(31, 23);
             this.cmdQuickCall.TabIndex = 27;
             this.cmdQuickCall.Text = "QS";
-            this.cmdQuickCall.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // lblCustPersonalNo
             // 
@@ -1266,7 +1257,7 @@ namespace OPUS.UI.Scheduler
             this.opusAppGrid.PreBlocks.Filter = TimeSlots.BookingFilter.All;
             this.opusAppGrid.PreBlocks.FilterInUse = TimeSlots.BookingFilter.All;
             this.opusAppGrid.Privacy = false;
-            this.opusAppGrid.RowTime = TimeSlots.eTimeUnit.minutes05;
+            this.opusAppGrid.RowTime = eTimeUnit.minutes05;
             this.opusAppGrid.SearchBooking = null;
             this.opusAppGrid.ShowPersonalAppBook = false;
             this.opusAppGrid.ShowPersonalBookingsInResources = false;
@@ -1516,7 +1507,6 @@ namespace OPUS.UI.Scheduler
             this.cmdOK.TabIndex = 19;
             this.cmdOK.Text = "OK";
             this.cmdOK.UseVisualStyleBackColor = false;
-            this.cmdOK.Click += new System.EventHandler(this.cmdOK_Click);
             // 
             // frmBooking
             // 

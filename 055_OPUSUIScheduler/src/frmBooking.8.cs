@@ -27,6 +27,9 @@ namespace OPUS.UI.Scheduler
             public short Main;
             public short PrintoutText;
             public short Price;
+
+            // frmBooking's field starts from this (all three positions 0; SetGridStyles sets them).
+            public static readonly ColumnType Grid = new ColumnType();
         }
 
         /// <summary>

@@ -238,7 +238,9 @@ namespace OPUS.UI.General
 		Office,
 		OpenOffice,
 		Resource,
-		OpenResource
+		OpenResource,
+		// 055's frmBooking builds its treatment tree without images: new; -1 is the tree view's no-image index.
+		None = -1
 	}
 
 	/// <summary>

@@ -576,7 +576,8 @@ namespace OPUS.WebService {
         /// <param name="Employee_ID"></param>
         /// <param name="Resources"></param>
         [WebMethod(EnableSession = true)]
-        public DataSet GetBookingDynamic(BookingDataSelection DS, DateTime getFromDate, DateTime getToDate, string employeeID, string resources, OPUS.Main.eBookingSearchCriteria searchCriteria) {
+        // 055's frmBooking calls it without the criteria: the normal search, by resource or by employee.
+        public DataSet GetBookingDynamic(BookingDataSelection DS, DateTime getFromDate, DateTime getToDate, string employeeID, string resources, OPUS.Main.eBookingSearchCriteria searchCriteria = OPUS.Main.eBookingSearchCriteria.Normal) {
             Scheduler ws = new Scheduler();
             ws.LoginInfo = LoginInfo;
             // The last argument is set from the application type: true only when this application

@@ -187,7 +187,9 @@ namespace OPUS.Main
         Spanish = 0x10000,
         // 032's PriceListUI deletes empty prices on the server before loading the price lists in this country; no
         // value in the first commit: new bit that no OpusBuild flag uses.
-        Azerbadjan = 0x20000
+        Azerbadjan = 0x20000,
+        // 055's frmBooking.
+        dk = Denmark
     }
 
     [Serializable]
@@ -295,7 +297,11 @@ namespace OPUS.Main
         // 055's frmToday shows the clinical view of today's list in this minor type; stands nowhere: new bit.
         Clinical = 2097152,
         // 055's frmScheduler loads company-specific report texts in the Danish Dalnovik build; stands nowhere: new bit.
-        Dalnovik = 4194304
+        Dalnovik = 4194304,
+        // 055's frmBooking shows pride providers and resource-type rules in these minor types; they stand nowhere: new bits.
+        Scheduler = 8388608,
+        Planner = 16777216,
+        Opus = 33554432
     }
 
     [Serializable]
@@ -434,6 +440,8 @@ namespace OPUS.Main
         Active = 16384,
         // Written from 056's frmOPUS SetPermissions (and 032, 018, 055): Edit is the right to modify; Print is a right of its own, an unused bit, new.
         Edit = Modify,
+        // 055's frmBooking: the right to change SMS templates, the right to modify.
+        UpdateAccess = Modify,
         Print = -32768, // the top bit of the short
         // 007's FKassen designer ties five panels to Hide; no bit is left and the first commit gives it no value:
         // it asks no right (NotSet), so the panels stay as the designer made them.

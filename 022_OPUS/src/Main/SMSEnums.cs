@@ -109,7 +109,12 @@ namespace OPUS.Main
         // 055's frmToday shows the SMS state of the day's bookings while SMS is on: the active state.
         On = Active,
         // 055's frmTodaySetting offers the SMS reminder columns when SMS is fully enabled: the active state.
-        fully_enabled = Active
+        fully_enabled = Active,
+        // 055's frmBooking uses the SMS group only while the SMS service is usable: the active state.
+        Working = Active,
+        ValidSms = Active,
+        SMS_Ok = Active,
+        Ready = Active
     }
 
     /// <summary>
@@ -257,7 +262,11 @@ namespace OPUS.Main
         ThankYouForVisiting = POST_Booking,
         ZalroMexSalesOffer = SalesOffer,
         CallingCard = Recall,
-        Paging = 19
+        Paging = 19,
+        // 055's frmBooking's SMS choices: the booking, thank-you (after the visit) and sales offer messages.
+        BookingBySms = Booking,
+        ThankYouForVisitingSms = POST_Booking,
+        SalesOfferSMS = SalesOffer
     }
 
     [Serializable]

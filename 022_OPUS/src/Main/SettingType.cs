@@ -56,6 +56,9 @@ namespace OPUS.Main
         OfficeQuickPlanPreblockModelList = Office,
         BusinessQuickPlanPreblockModelList = EmployeeBusiness,
         // LoadComboBox's plain quick-plan list: read at the setting's own scope, never sent; new, the next unused number.
-        QuickPlanTreatmentList = 27
+        QuickPlanTreatmentList = 27,
+        // 055's frmBooking reads setting 8002/1 (the price list) under this name; 070's OpusDBPredef seeds it with
+        // setting type 10.
+        StandardOption = GroupEconomic
     }
 }

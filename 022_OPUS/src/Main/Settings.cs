@@ -325,7 +325,22 @@ namespace OPUS.Main
         // 055's frmToday and frmTodaySetting keep the shown columns of today's patients (070's setting 36 of group 3000,
         // "the columns shown in today's patients") under these names.
         THODA_SETTING = TodaysPatients,
-        TodaysPatientsGridView = TodaysPatients
+        TodaysPatientsGridView = TodaysPatients,
+        // 055's frmBooking: the treatment part and the pride/other bookings panel of the booking form, texts of
+        // the active employee only.
+        ShowTreatmentPart = BookingShowTreatments,
+        ShowPatient = BookingShowPrideAndOtherBookings,
+        boolSeeSchedulerPrideEmployeeOnly = ShowOnlyPersonalAppointmentTexts,
+        // 055's frmBooking: these stand in no seed row or SQL of the first commit: new, unused numbers.
+        RespByWorkingHours = 52,
+        CheckWorkingPeriod = 53,
+        OtherDentistFreeTime = 54,
+        MaxStart = 55,
+        MinEnd = 56,
+        PlannerSettUseBusiness = 57,
+        boolSchedulerChangeView = 58,
+        boolInitiateSchedulerBookingTextField = 59,
+        boolPreSetEmployeeFromCalcWorkHours = 61
     }
 
     // The setting groups by name (the GroupCode of 070's Setting rows), as 055's frmToday asks for its group.

@@ -40,6 +40,8 @@ namespace OPUS.Main
         NoShow = Absentee,
         DontBook = 12,
         // 055's appointment statistics counts the hours of kept (Confirmed, above) and missed bookings.
-        Absent = Absentee
+        Absent = Absentee,
+        // 055's frmBooking: a booking changed after it was made, the booking with history.
+        ActiveModified = ActiveWithHistory
     }
 }

@@ -15,6 +15,8 @@ namespace OPUS.Main
 		// 055's UIScheduler reads the record's price rate letters H, M, L, E: M is the middle rate; the emergency rate
 		// stands in no other form: new (5, the next free value).
 		Medium = Middle,
-		Emergency = 5
+		Emergency = 5,
+		// 055's frmBooking starts a treatment's price rate unset before it is read: new (0 is unused).
+		none = 0
 	};
 }

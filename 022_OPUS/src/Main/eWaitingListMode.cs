@@ -14,6 +14,8 @@ namespace OPUS.Main
         // 055's frmWatchList: the view that selects patients from the list (its Select patients button shows), and
         // the plain list view (the button hides).
         prbSelectCustomersView = SelectList,
-        prbWaitingListView = List
+        prbWaitingListView = List,
+        // 055's frmBooking opens a list to pick an entry into the booking: new, the next unused number.
+        Booking = 3
     }
 }

@@ -23,6 +23,11 @@ namespace OPUS.Main
 		Waitinglist_ALL = All,
 		// 056's Reports menu names the absentee and cancelled lists as another version did.
 		AbsenteeAppmnts = Absentee,
-		CancelledAppmnts = Cancelled
-	};
+		CancelledAppmnts = Cancelled,
+		// 055's frmBooking opens the lists by these names: the quick-call list, the absentees (not arrived);
+		// the control list stands nowhere: new, the next unused number.
+		QuickCall = QuickCallSystem,
+		NotArrivedPatient = Absentee,
+		Control = 7
+    };
 }

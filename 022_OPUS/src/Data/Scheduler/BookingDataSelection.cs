@@ -17,6 +17,9 @@ namespace OPUS.Data.Scheduler
         SMS = 128,
         StartEnd = 256,
         // 055's appointment book reads its shown bookings with every table the booking fetcher can add.
-        All_ = Period | Resource | Employee | Patient | User | Treatment | BookingHistory | SMS
+        All_ = Period | Resource | Employee | Patient | User | Treatment | BookingHistory | SMS,
+        // 055's frmBooking reads the day's bookings with all their details: every table, as the appointment book.
+        BookingSortableAll = All_,
+        BookingDetailSortableAll = All_
     }
 }

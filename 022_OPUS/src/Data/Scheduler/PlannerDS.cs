@@ -24,6 +24,25 @@ namespace OPUS.Data.Scheduler
             get { return (lnkPlannerResourceDataTable)Tables["lnkPlannerResource"]; }
         }
 
+        // 055's frmBooking and UIScheduler read the planner's employees by ActorID for their pride providers and
+        // recall minutes (EmployeeActor's columns). The planner fetch of this version brings no such table, so it is
+        // made empty on first use and the callers take their no-row branch.
+        public DataTable Employee
+        {
+            get
+            {
+                if (!Tables.Contains("Employee"))
+                {
+                    DataTable employee = Tables.Add("Employee");
+                    employee.Columns.Add("ActorID", typeof(int));
+                    employee.Columns.Add("Pride1Emp_ID", typeof(int));
+                    employee.Columns.Add("Pride2Emp_ID", typeof(int));
+                    employee.Columns.Add("RecallMinutes", typeof(int));
+                }
+                return Tables["Employee"];
+            }
+        }
+
         [Serializable]
         public partial class PlannerDataTable : TypedTableBase<PlannerRow>
         {

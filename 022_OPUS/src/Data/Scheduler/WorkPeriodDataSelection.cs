@@ -10,6 +10,9 @@ namespace OPUS.Data.Scheduler
         // 055's appointment book asks for the basic data: the rows alone, no selection added.
         BasicData = None,
         Resource = 1,
-        SchemaBatch = 2
+        SchemaBatch = 2,
+        // 055's frmBooking reads the day's work periods as the appointment book does: the rows alone.
+        PeriodSortableAll = BasicData,
+        CommentSortableAll = BasicData
     }
 }
