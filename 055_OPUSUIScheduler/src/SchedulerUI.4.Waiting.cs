@@ -7,7 +7,6 @@
 //   private void RepeatPreBlock(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'RepeatPreBlock' and no accessible extension method 'RepeatPreBlock' accepting a first argument of type 'UIScheduler' could be found
 //   private void NewWorkPeriod(bool acceptRecall)  --  CS0117: 'eWorkingHourStatus' does not contain a definition for 'Pending'
 //   private bool OpenNewBooking(object sender)  --  CS0117: 'eSchedulerView' does not contain a definition for 'WorkSchedule'
-//   private void OpenBooking(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBooking' and no accessible extension method 'OpenBooking' accepting a first argument of type 'UIScheduler' could be found
 //   private void NewBooking(object sender, EventArgs e, string bookingCategoryGUID, int durati  --  CS1061: 'UIScheduler' does not contain a definition for 'CreateBooking' and no accessible extension method 'CreateBooking' accepting a first argument of type 'UIScheduler' could be found
 //   internal void IniPlanners()  --  CS0103: The name 'IniPlannerSettings' does not exist in the current context
 //   private void SetPlanner()  --  CS0103: The name 'ShowPlanner' does not exist in the current context
@@ -666,11 +665,6 @@ namespace OPUS.UI.Scheduler
 			}
 
 			return returnValue;
-		}
-
-		private void OpenBooking(object sender, EventArgs e)
-		{
-			objUI.OpenBooking(this.frmScheduler, (Booking)_selectedTimeSlot, _appGrid.WorkingHours);
 		}
 
 		private void NewBooking(object sender, EventArgs e, string bookingCategoryGUID, int duration, string description, bool personalBooking, DataRow drBookingModel, bool tagAutoInvoice)

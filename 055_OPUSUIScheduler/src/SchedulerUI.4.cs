@@ -44,5 +44,10 @@ namespace OPUS.UI.Scheduler
 
 
 		#endregion Event
+
+		private void OpenBooking(object sender, EventArgs e)
+		{
+			objUI.OpenBooking(this.frmScheduler, (Booking)_selectedTimeSlot, _appGrid.WorkingHours);
+		}
 	}
 }

@@ -14,7 +14,6 @@ namespace OPUS.UI.Scheduler
             frmScheduler f = frmScheduler;
             f.PopupTimeSlotMenu += PopupTimeSlotMenu;
             f.ToolBar_ButtonClick += ToolBar_ButtonClick;
-            f.OpenBooking += OpenBooking;
             f.RepeatPreBlock += RepeatPreBlock;
             f.OpenNewBooking += OpenNewBooking;
             f.Colour_Click += Colour_Click;

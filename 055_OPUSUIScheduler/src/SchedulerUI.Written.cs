@@ -133,6 +133,7 @@ namespace OPUS.UI.Scheduler
             f.MouseUpInGridArea += MouseUpInGridArea;
             f.Calendar_Leave += Calendar_Leave;
             f.RepeatBooking += RepeatBooking;
+            f.OpenBooking += OpenBooking;
             f.DragOver += DragOver;
             f.DragOverOutside += DragOverOutside;
             f.BeforeResizeBooking += BeforeResizeBooking;

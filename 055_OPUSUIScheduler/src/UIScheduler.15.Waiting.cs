@@ -13,7 +13,6 @@
 //   public void OpenPlannerDialog()  --  CS0246: The type or namespace name 'frmPlanner' could not be found
 //   internal DialogResult OpenNewBooking(bool openForm, Form parentForm, ArrayList arrBookings  --  CS0103: The name 'ValidateBookings' does not exist in the current context
 //   private bool CallCenterBookingIsOk(TimeSlots workingHours, Booking booking)  --  CS0117: 'PlannerSettings' does not contain a definition for 'InheritEmpBooking'
-//   internal void OpenBooking(Form parentForm, Booking selectedBooking, TimeSlots workinghours  --  CS0103: The name 'AddressProtectionLogin' does not exist in the current context
 //   public void OpenTreatment(Treatment treatment)  --  CS0246: The type or namespace name 'TreatmentUI' could not be found
 using System;
 using System.Collections;
@@ -266,46 +265,6 @@ namespace OPUS.UI.Scheduler
                 return false;
             }
             return true;
-        }
-
-        internal void OpenBooking(Form parentForm, Booking selectedBooking, TimeSlots workinghours)
-        {
-            var booking = selectedBooking;
-            if (selectedBooking.Virtual)
-            {
-                // A virtual booking carries a negative ID whose absolute value is the real booking
-                // ID followed by three extra digits. Negating it and dropping the last three
-                // characters gives the ID used to look up the fetched booking; for example,
-                // -12345007 becomes "12345007" and then 12345. The lookup only searches
-                // _fetchedBookings, so the real booking must already have been fetched.
-                var virtualId = Convert.ToInt64(selectedBooking.BookingID * (-1)).ToString();
-                var idReal = Convert.ToInt32(virtualId.Substring(0, virtualId.Length - 3));
-                booking = (Booking)_fetchedBookings.GetByID(idReal);
-            }
-            // The form edits a clone, so the booking held in _fetchedBookings is not changed
-            // unless the edit is saved and the appointments are refreshed.
-            booking = CloneBooking(booking);
-
-            if (parentForm is frmAppointments)
-            {
-                booking.Patient = (Patient)OpusGlobal.Instance().ActiveCustomer;
-            }
-
-            var arrBookings = new ArrayList();
-            arrBookings.Add(booking);
-
-            // The address-protection check, with its audit log, runs before any booking details
-            // are shown. If it fails, the form is never opened.
-            if (!AddressProtectionLogin(booking.Patient.AddressProtection, booking.Patient.ActorID, AuditTable.Patient, AuditType.Select, AuditEvent.PatientAddressProtectionLog_View, string.Format("PatientID {0} appointment info with code 6/7", booking.Patient.ActorID)))
-                return;
-
-            frmBooking f = new frmBooking(this, arrBookings, workinghours);
-
-            // Appointments are refreshed after any result except Cancel.
-            if (DialogResult.Cancel != f.ShowDialog(parentForm))
-            {
-                RefreshAppointments(parentForm);
-            }
         }
 
         public void OpenTreatment(Treatment treatment)

@@ -642,6 +642,46 @@ namespace OPUS.UI.Scheduler
             // is whatever the dialog left in it.
             return dsSearchResult;
         }
+
+        internal void OpenBooking(Form parentForm, Booking selectedBooking, TimeSlots workinghours)
+        {
+            var booking = selectedBooking;
+            if (selectedBooking.Virtual)
+            {
+                // A virtual booking carries a negative ID whose absolute value is the real booking
+                // ID followed by three extra digits. Negating it and dropping the last three
+                // characters gives the ID used to look up the fetched booking; for example,
+                // -12345007 becomes "12345007" and then 12345. The lookup only searches
+                // _fetchedBookings, so the real booking must already have been fetched.
+                var virtualId = Convert.ToInt64(selectedBooking.BookingID * (-1)).ToString();
+                var idReal = Convert.ToInt32(virtualId.Substring(0, virtualId.Length - 3));
+                booking = (Booking)_fetchedBookings.GetByID(idReal);
+            }
+            // The form edits a clone, so the booking held in _fetchedBookings is not changed
+            // unless the edit is saved and the appointments are refreshed.
+            booking = CloneBooking(booking);
+
+            if (parentForm is frmAppointments)
+            {
+                booking.Patient = (Patient)OpusGlobal.Instance().ActiveCustomer;
+            }
+
+            var arrBookings = new ArrayList();
+            arrBookings.Add(booking);
+
+            // The address-protection check, with its audit log, runs before any booking details
+            // are shown. If it fails, the form is never opened.
+            if (!AddressProtectionLogin(booking.Patient.AddressProtection, booking.Patient.ActorID, AuditTable.Patient, AuditType.Select, AuditEvent.PatientAddressProtectionLog_View, string.Format("PatientID {0} appointment info with code 6/7", booking.Patient.ActorID)))
+                return;
+
+            frmBooking f = new frmBooking(this, arrBookings, workinghours);
+
+            // Appointments are refreshed after any result except Cancel.
+            if (DialogResult.Cancel != f.ShowDialog(parentForm))
+            {
+                RefreshAppointments(parentForm);
+            }
+        }
     }
 
     #endregion

@@ -247,5 +247,22 @@ namespace OPUS.UI.Scheduler
                     return Color.White;
             }
         }
+
+        /// <summary>
+        /// Written from its callers (OpenBooking, SchedulerUI's booking and print menus): the address-protection check
+        /// before a protected patient's details are shown, as OpusGlobal makes it when such a patient is selected. A
+        /// patient without protection passes; a protected one only when the login OpusGlobal.AddressProtectionLogin asks
+        /// for succeeds, and that view is written to the audit log with the caller's table, type, event and text.
+        /// </summary>
+        internal bool AddressProtectionLogin(byte addressProtection, int actorID, AuditTable auditTable, AuditType auditType, AuditEvent auditEvent, string text)
+        {
+            if (!OPUS.BusinessLogic.Helpers.AddressProtection.HasAddressProtection(addressProtection))
+                return true;
+            var global = OPUS.Global.OpusGlobal.Instance();
+            if (global.AddressProtectionLogin == null || !global.AddressProtectionLogin(actorID))
+                return false;
+            global.AuditAddRecord(null, new OPUS.Global.OpusAuditEventArgs(global.ActiveEmployee.ActorID, global.ActiveBusiness.ActorID, actorID, auditTable, 0, 0, auditType, auditEvent, AuditSeverity.Warning, text, false));
+            return true;
+        }
     }
 }
