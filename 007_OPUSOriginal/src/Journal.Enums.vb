@@ -18,4 +18,21 @@ Partial Public Class Journal
         noDoNotDelete
     End Enum
 
+    ''' <summary>The Norwegian e-prescription's state that eReseptStatus reads (EprescriptionNorway.ExternalPrescriptionStatus
+    ''' of the journal row), whose icon ProcessJournalRow shows in the Files column (Journal.11). Each value is the number
+    ''' of the icon the caller gives it (EPrescriptionNorway_status_1_er_ready_to_send ... _status_8_er_rf_status_T_seponering,
+    ''' Numbers_9); the numbering is read from those names.</summary>
+    ' new: no file holds this enum; its values are read from the icon numbers above.
+    Private Enum eReseptRecStatus
+        RD_ReadyToSend = 1
+        RD_Sent = 2
+        RD_Printed = 3
+        RD_Faxed = 4
+        RD_Phoned = 5
+        RD_Unknown = 6
+        RD_Local = 7
+        R3_LocalReplaced = 8
+        RD_Signed = 9
+    End Enum
+
 End Class

@@ -326,7 +326,13 @@ Partial Public Class Journal
         End If
     End Sub
 
-    ' From Journal.11.vb; waits for: Type 'modFaktura.AppRecStatus' is not defined.
+    ' From Journal.11.vb; waits for: Type 'OPUS.Helfo.Sykemelding' is not defined. (062's Sykemelding is left out of 062: it
+    ' needs 067's OPUS.UI.General, which 062 does not reference, frm_Settings, SykemeldingHandler, OPUS.Global.SettingStructureType
+    ' and MsgHeadHandler. Also: 023's OPUS.GalbemexLink.cls_HELFO, whose pieces wait for 037's MsgHeadHandler (itself waiting for
+    ' MessageSerializer); 022's DSControlFiller.GetEmployeeDisplayedNameByLicenseID/GetBusinessDisplayedNameByBusinessLicenseID and
+    ' MinorApplicationType.Odontology; PasientmanagementREGCODE (two codes with no value in the first commit); ShowFordelningText and
+    ' IsPrintoutRecord (left-out JOURNAL1 pieces); FinnInitialer (UpgradeSupport.Initials.vb). 007 may reference 062 and 023: neither
+    ' reaches 007.)
     ''' <summary>
     ''' Turns the current objJr record into one journal grid row and updates the tooth chart arrays
     ''' and the form's running totals. The chart is updated even for rows that end up hidden. Only
@@ -6087,7 +6093,9 @@ Partial Public Class Journal
         Return retVal
     End Function
 
-    ' From Journal.9.vb; waits for: 'ElderixDoChangeJournal' is not a member of 'Permission'.
+    ' From Journal.9.vb; waits for: 'ElderixDoChangeJournal' is not a member of 'Permission'. (Also: 022's Entity.ElderixJournalView/
+    ' JournalChangeAutoReader/OpusTfr/Jr_Note_P/Jr_Note_U, Permission.ElderixDoEdit, AuditTable.Undefined,
+    ' AuditEvent.JournalToAutoReaderStatus; 023's OPUS.GalbemexLink.frm_FakeAppRec (left out of 023); IsExportedInvoiceRow, VisPopup.)
     Private Sub ShowRightClickMenu(ByVal Row As Integer, ByVal Col As Integer, ByVal button As MouseButtons, Optional ByVal elderixJournalRightClickMenu As OPUS.BusinessLogic.Enums.ElderixJournalRightClick = OPUS.BusinessLogic.Enums.ElderixJournalRightClick.Default)
 
         Dim rsJr, rs As ADODB.Recordset
@@ -6398,7 +6406,10 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From Journal.frm.2.vb; waits for: 'PasVelg' is not declared. It may be inaccessible due to its protection level.
+    ' From Journal.frm.2.vb; waits for: 'BeginInit' is not a member of 'DataGridView'. (DV is a DataGridView, whose BeginInit/EndInit
+    ' are ISupportInitialize's, not callable by name in VB. Also: IterateJournalRows -> ProcessJournalRow (above); VisTenner() stands
+    ' nowhere (the local visTenner answers the name); SjekkKjOrt, SettKnapper (this piece); AntallTSoknader/AntallTRegninger,
+    ' modIslandsk.AntallTSoknaderIs/AntallTRegningerIs, WarnAboutTreatmentStartDateTVR2008, ReloadGraphics stand nowhere.)
 	Private Sub VelgFraBase(Optional ByVal updateFromDatabase As Boolean = True, Optional ByVal createTeeths As Boolean = False)
 
 		If Not Me.MdiParent Is Nothing Then
