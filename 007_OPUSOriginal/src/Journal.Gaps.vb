@@ -329,8 +329,7 @@ Partial Public Class Journal
     ' From Journal.11.vb; waits for: Type 'OPUS.Helfo.Sykemelding' is not defined. (062's Sykemelding is left out of 062: it
     ' needs 067's OPUS.UI.General, which 062 does not reference, frm_Settings, SykemeldingHandler, OPUS.Global.SettingStructureType
     ' and MsgHeadHandler. Also: 023's OPUS.GalbemexLink.cls_HELFO, whose pieces wait for 037's MsgHeadHandler (itself waiting for
-    ' MessageSerializer); 022's DSControlFiller.GetEmployeeDisplayedNameByLicenseID/GetBusinessDisplayedNameByBusinessLicenseID and
-    ' MinorApplicationType.Odontology; PasientmanagementREGCODE (two codes with no value in the first commit); ShowFordelningText and
+    ' MessageSerializer); 022's MinorApplicationType.Odontology; PasientmanagementREGCODE (two codes with no value in the first commit); ShowFordelningText and
     ' IsPrintoutRecord (left-out JOURNAL1 pieces); FinnInitialer (UpgradeSupport.Initials.vb). 007 may reference 062 and 023: neither
     ' reaches 007.)
     ''' <summary>

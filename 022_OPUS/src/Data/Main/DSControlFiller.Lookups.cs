@@ -85,6 +85,21 @@ namespace OPUS.Data.Main
             return 0;
         }
 
+        /// <summary>
+        /// The displayed name of the employee with the licence id (007 Journal's BID and student columns); an empty string when
+        /// unknown or not set.
+        /// </summary>
+        public string GetEmployeeDisplayedNameByLicenseID(int employeeLicenseID)
+        {
+            return GetEmployeeDisplayedNameByEmployeeID(GetEmployeeIDByLicenseID(employeeLicenseID));
+        }
+
+        /// <summary>The name of the business with the licence id (007 Journal's BID column, frmOverfor); an empty string when unknown.</summary>
+        public string GetBusinessDisplayedNameByBusinessLicenseID(int businessLicenseID)
+        {
+            return GetBusinessDisplayedNameByBusinessID(GetBusinessActorIDByLicenseID(businessLicenseID));
+        }
+
         /// <summary>The ActorID of the business with the licence id whose licence is active; 0 when none.</summary>
         public int GetBusinessActorIDByActiveLicense(int businessLicenseID)
         {
