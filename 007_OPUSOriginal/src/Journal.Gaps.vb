@@ -4334,7 +4334,8 @@ Partial Public Class Journal
                OpusGlobal.Instance().Permission.HasAccess(Main.Entity.Dokument, Main.Permission.Modify)
     End Function
 
-    ' From Journal.3.vb; waits for: 'ContactType' is not declared. It may be inaccessible due to its protection level.
+    ' From Journal.3.vb; waits for: 'ContactType' is not declared. It may be inaccessible due to its protection level. (022's
+    ' OPUS.Main.ContactType, Private and Company, stands nowhere; also Entity.TVR2008/PatientOverview, and ShowGraphics stands nowhere.)
   ''' <summary>
   ''' Lays out the toolbar buttons and graphics panels for view mode Funk (0 to 6). Modes 0 and 2
   ''' show status only, 1 diagnosis, 3 and 4 treatment, 5 both, and 6 the expanded grid.
