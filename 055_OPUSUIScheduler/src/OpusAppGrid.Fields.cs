@@ -180,6 +180,22 @@ namespace OPUS.UI.Scheduler
             set { _displayColumnFooter = value; }
         }
 
+        // Written from its callers (EmpDayUI, frmBooking, SchedulerUI's row-height menu): the row-height choice
+        // that IniGrid reads as _rowHeightIndex (heightAuto fits the rows to the area). heightN gives N times the
+        // grid's first height (its defaults: height1 and 3 pixels per five-minute row).
+        public eRowHeight RowHeight
+        {
+            get { return _rowHeightIndex; }
+            set
+            {
+                _rowHeightIndex = value;
+                if (value != eRowHeight.heightAuto)
+                    _rowHeight = (byte)((int)value * 3 * (int)RowTime);
+                IniGrid();
+                Invalidate();
+            }
+        }
+
         public bool DisplayTimeLine
         {
             get { return _displayTimeLine; }

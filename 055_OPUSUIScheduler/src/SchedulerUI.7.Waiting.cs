@@ -12,7 +12,6 @@
 //   private void GetWaitingList()  --  CS0117: 'WaitingListDataSelection' does not contain a definition for 'OnlyForProvidingResource'
 //   private void gridWaitingList_InitializeRow(object sender, InitializeRowEventArgs e)  --  CS0246: The type or namespace name 'GridItemBase' could not be found
 //   private void ActorChanged(object sender, OpusCustomerChangedEventArgs e)  --  CS0117: 'OpusCountry' does not contain a definition for 'Qatar'
-//   private void OpenEmpDay(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenEmployeeDay' and no accessible extension method 'OpenEmployeeDay' accepting a first argument of type 'UIScheduler' could be found
 //   private void MovePatient(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
 //   private void MoveClinic(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
 //   private void MoveIncorrect(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
@@ -351,12 +350,6 @@ namespace OPUS.UI.Scheduler
 		}
 	}
 
-	private void OpenEmpDay(object sender, EventArgs e)
-	{
-		((Control)frmScheduler).Top = 0;
-		((Control)frmScheduler).Left = 205;
-		objUI.OpenEmployeeDay(frmScheduler);
-	}
 
 	private void MovePatient(object sender, EventArgs e)
 	{

@@ -374,4 +374,11 @@ public partial class SchedulerUI : BaseUI
 			HandleError(ex);
 		}
 	}
+
+	private void OpenEmpDay(object sender, EventArgs e)
+	{
+		((Control)frmScheduler).Top = 0;
+		((Control)frmScheduler).Left = 205;
+		objUI.OpenEmployeeDay(frmScheduler);
+	}
 }

@@ -5,7 +5,6 @@
 //   public bool printRecallReminder(DataSet ds)  --  CS0234: The type or namespace name 'rptRecallCard' does not exist in the namespace 'OPUS.UI.Scheduler.Reports'
 //   public Form GetPrintRecallCardsForm()  --  CS0246: The type or namespace name 'frmPrintRecallCard' could not be found
 //   public Form GetBatchBookingsForm()  --  CS0246: The type or namespace name 'frmGetBatchBookings' could not be found
-//   public void OpenEmployeeDay(Form parent)  --  CS0246: The type or namespace name 'EmpDayUI' could not be found
 //   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found
 //   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found
 //   public void OpenPreblock(Form parentForm)  --  CS0246: The type or namespace name 'frmPreblock' could not be found
@@ -126,11 +125,6 @@ namespace OPUS.UI.Scheduler
             return new frmGetBatchBookings(BatchObjectType.BatchPrint);
         }
 
-        public void OpenEmployeeDay(Form parent)
-        {
-            var tmp = new EmpDayUI(this);
-            tmp.Display(parent);
-        }
 
         public void OpenPlannerEmployee(Form parentForm, int employeeID)
         {

@@ -642,6 +642,12 @@ namespace OPUS.UI.Scheduler
             // is whatever the dialog left in it.
             return dsSearchResult;
         }
+
+        public void OpenEmployeeDay(Form parent)
+        {
+            var tmp = new EmpDayUI(this);
+            tmp.Display(parent);
+        }
     }
 
     #endregion

@@ -15,6 +15,9 @@ namespace OPUS.Main
         Normal = Active,
         Valid = Active,
         OK = Active,
-        Ok = Active
+        Ok = Active,
+        // The employee's day view (055 EmpDayUI) shows the working hours in force under this name, where the
+        // appointment book's own load (SchedulerUI.PopulateBookings) passes Active.
+        Practice = Active
     }
 }
