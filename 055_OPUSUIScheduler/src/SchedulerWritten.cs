@@ -130,7 +130,14 @@ namespace OPUS.Main
         Sms = 4,
         SMSSystemPrinterEmail = CallingCard | Email | Sms,
         // The recall settings window's SMS box reads and sets the SMS flag under this name.
-        HL7 = Sms
+        HL7 = Sms,
+        // The recall card batch's NotificationType (frmPrintRecallCard's getNotificationType/setElements): the ways
+        // used when the first fails. 070's update 1531 marks the card delivered for batches with bit 8 set: the card
+        // second (FallBack1); SMS second, e-mail third, card third take the next bits (new).
+        FallBack1 = 8,
+        FallBack2 = 16,
+        FallBack3 = 32,
+        FallBack4 = 64
     }
 }
 
@@ -162,5 +169,15 @@ namespace OPUS.UI.Scheduler
     {
         ContactReached = 1,
         ContactNotReached = 2
+    }
+}
+
+namespace OPUS.UI.Scheduler
+{
+    // What a batch screen (frmGetBatchBookings) lists: frmPrintRecallCard and UIScheduler open it for the recall card
+    // print batches. The first commit names no value: new.
+    public enum BatchObjectType
+    {
+        BatchPrint = 1
     }
 }

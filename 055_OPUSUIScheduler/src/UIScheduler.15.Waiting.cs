@@ -3,8 +3,6 @@
 //   internal object OpenListWaitingList(Form parentForm, eWatchList typeOfList, eWaitingListMo  --  CS0117: 'eWaitingListMode' does not contain a definition for 'Dialog'
 //   public bool PrintAppointmentsByPatientID(int actorID)  --  CS0234: The type or namespace name 'rptAppointments' does not exist in the namespace 'OPUS.UI.Scheduler.Reports'
 //   public bool printRecallReminder(DataSet ds)  --  CS0234: The type or namespace name 'rptRecallCard' does not exist in the namespace 'OPUS.UI.Scheduler.Reports'
-//   public Form GetPrintRecallCardsForm()  --  CS0246: The type or namespace name 'frmPrintRecallCard' could not be found
-//   public Form GetBatchBookingsForm()  --  CS0246: The type or namespace name 'frmGetBatchBookings' could not be found
 //   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found
 //   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found
 //   public void OpenPreblock(Form parentForm)  --  CS0246: The type or namespace name 'frmPreblock' could not be found
@@ -115,15 +113,7 @@ namespace OPUS.UI.Scheduler
 
         }
 
-        public Form GetPrintRecallCardsForm()
-        {
-            return new frmPrintRecallCard();
-        }
 
-        public Form GetBatchBookingsForm()
-        {
-            return new frmGetBatchBookings(BatchObjectType.BatchPrint);
-        }
 
 
         public void OpenPlannerEmployee(Form parentForm, int employeeID)

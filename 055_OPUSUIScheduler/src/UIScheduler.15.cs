@@ -648,6 +648,16 @@ namespace OPUS.UI.Scheduler
             var tmp = new EmpDayUI(this);
             tmp.Display(parent);
         }
+
+        public Form GetPrintRecallCardsForm()
+        {
+            return new frmPrintRecallCard();
+        }
+
+        public Form GetBatchBookingsForm()
+        {
+            return new frmGetBatchBookings(BatchObjectType.BatchPrint);
+        }
     }
 
     #endregion

@@ -215,7 +215,9 @@ namespace OPUS.UI.General
 		// 007's frmSnomedToothHealthStatus prints its statistics grid as a plain report with it: the Standard profile.
 		BasisUtskrift = Standard,
 		// 032's ExaminationFormObject prints the dental examination with it; its twin in 049 prints the same report as Report.
-		DentalExamination = Report
+		DentalExamination = Report,
+		// 055's frmPrintRecallCard prints the recall cards (rptRecallCard) with it: the RecallCard profile.
+		ReminderCard = RecallCard
 	}
 
 	/// <summary>

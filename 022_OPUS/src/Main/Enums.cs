@@ -295,7 +295,13 @@ namespace OPUS.Main
         // 055's frmToday shows the clinical view of today's list in this minor type; stands nowhere: new bit.
         Clinical = 2097152,
         // 055's frmScheduler loads company-specific report texts in the Danish Dalnovik build; stands nowhere: new bit.
-        Dalnovik = 4194304
+        Dalnovik = 4194304,
+        // 055's frmPrintRecallCard takes the company's report texts for the Norwegian patient recall type; stands
+        // nowhere: new bit.
+        PatientRecall = 8388608,
+        // 055's rptRecallCard: the same Norwegian type, whose recall cards take the report texts (type 100) of the
+        // card's business, as the form takes the active business's.
+        DentalPro = PatientRecall
     }
 
     [Serializable]
@@ -438,6 +444,9 @@ namespace OPUS.Main
         // 007's FKassen designer ties five panels to Hide; no bit is left and the first commit gives it no value:
         // it asks no right (NotSet), so the panels stay as the designer made them.
         Hide = NotSet,
+        // 055's frmPrintRecallCard lets address-protected patients into the recall card list with this right of the
+        // scheduler's second page: the All right (070's update 42: print one's own or all recall cards).
+        ViewAll = All,
         // The rights 007's payment screen (InngGiro2) asks for under other names: the Norwegian Lese/Endre/Administrere
         // are Read/Modify/Admin; ReadAccess, Owner, GrantedAll, RootAccess and ListAndPreview are Read, Own, All,
         // FullControl and View; SpecialAccess is the single right of an execute-type entity, Yes (as Execute).

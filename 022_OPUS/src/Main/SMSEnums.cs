@@ -257,7 +257,9 @@ namespace OPUS.Main
         ThankYouForVisiting = POST_Booking,
         ZalroMexSalesOffer = SalesOffer,
         CallingCard = Recall,
-        Paging = 19
+        Paging = 19,
+        // 055's frmPrintRecallCard fetches the supplier's recall SMS template under this name: the recall message.
+        PatientRecall = Recall
     }
 
     [Serializable]

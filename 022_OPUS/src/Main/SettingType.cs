@@ -56,6 +56,9 @@ namespace OPUS.Main
         OfficeQuickPlanPreblockModelList = Office,
         BusinessQuickPlanPreblockModelList = EmployeeBusiness,
         // LoadComboBox's plain quick-plan list: read at the setting's own scope, never sent; new, the next unused number.
-        QuickPlanTreatmentList = 27
+        QuickPlanTreatmentList = 27,
+        // 055's frmPrintRecallCard reads its recall card settings at this scope: 070 seeds them (group 13000) with
+        // setting type 5, and the form saves them with the owner-less SaveSetting, which writes at the seeded type.
+        Global = User
     }
 }

@@ -332,7 +332,10 @@ namespace OPUS.Main
     public enum SettingGroup
     {
         // The planner's settings (070's OpusDBPredef: group 3000).
-        Scheduler = 3000
+        Scheduler = 3000,
+        // 055's frmPrintRecallCard reads and saves the recall card settings (card/SMS/e-mail always, the fallbacks,
+        // the letter template) in this group: 070's OpusDBPredef seeds them as group 13000, codes 0-8.
+        PrintRecallCard = 13000
     }
 
     [Serializable]
