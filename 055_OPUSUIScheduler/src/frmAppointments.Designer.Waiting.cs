@@ -6,8 +6,6 @@ namespace OPUS.UI.Scheduler
     {
         private void WaitingHandlers_frmAppointments_Designer()
         {
-            // frmAppointments.Designer.cs line 82
-            this.ultraGrid1.InitializeRow += new Infragistics.Win.UltraWinGrid.InitializeRowEventHandler(this.ultraGrid1_InitializeRow);
             // frmAppointments.Designer.cs line 84
             this.ultraGrid1.MouseDoubleClick += new System.Windows.Forms.MouseEventHandler(this.ultraGrid1_MouseDoubleClick);
             // frmAppointments.Designer.cs line 85

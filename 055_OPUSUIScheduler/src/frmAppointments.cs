@@ -114,6 +114,160 @@ namespace OPUS.UI.Scheduler
         }
 
 
+        private void ultraGrid1_InitializeRow(object sender, InitializeRowEventArgs e)
+        {
+            // Derived cells are filled only on the first initialization. Band 2 appends to its
+            // parent's text, so running it again would add the same names twice.
+            if (!e.ReInitialize)
+            {
+                if (e.Row.Band.Index == 0)
+                {
+                    // Capitalises the culture's weekday name, so "mandag" becomes "Mandag". The
+                    // rest of the name is kept as it is.
+                    string strWeekday = ((DateTime) e.Row.Cells["Start"].Value).ToString("dddd");
+                    e.Row.Cells["Weekday"].Value =
+                        strWeekday.Substring(0, 1).ToUpper() + strWeekday.Substring(1, strWeekday.Length - 1);
+
+                    if ((bool) e.Row.Cells["QuickCallSystem"].Value)
+                    {
+                        e.Row.Cells["QSSystem"].Value = GetString("ResText_Yes", "Yes"); //"Ja";
+                    }
+                    else {
+                        e.Row.Cells["QSSystem"].Value = "";
+                    }
+
+                    if ((int) e.Row.Cells["NoOfMoves"].Value == 0)
+                    {
+                        e.Row.Cells["NoMoves"].Value = "";
+                    }
+                    else
+                    {
+                        e.Row.Cells["NoMoves"].Value = e.Row.Cells["NoOfMoves"].Value;
+                    }
+
+                    if ((bool) e.Row.Cells["SetToBeCalled"].Value)
+                    {
+                        if ((bool) e.Row.Cells["Called"].Value)
+                        {
+                            e.Row.Cells["Written"].Value = GetString("ResText_Yes", "Yes") + @" - " +
+                                                           Properties.Resources.frmAppointments_Done; //"Done!";
+                        }
+                        else {
+                            e.Row.Cells["Written"].Value = GetString("ResText_Yes", "Yes"); //"Ja";
+                        }
+                    }
+                    else {
+                        e.Row.Cells["Written"].Value = GetString("ResText_No", "No"); //"Nej";
+                    }
+
+                    string statusText = "";
+
+                    // Absentee rows turn red and cancelled rows gray. The status word is added to
+                    // the displayed appointment text, not to Description.
+                    if (System.Convert.ToInt32(e.Row.Cells["Status"].Value) == (short) eBookingStatus.Absentee)
+                    {
+                        statusText = " - " +Properties.Resources.ResText_Absentee +"!";
+                        e.Row.Appearance.BackColor = Color.Red;
+                    }
+                    else if (System.Convert.ToInt32(e.Row.Cells["Status"].Value) == (short) eBookingStatus.Cancelled)
+                    {
+                        statusText = " - " +Properties.Resources.ResText_Cancelled;
+                        e.Row.Appearance.BackColor = Color.Gray;
+                    }
+
+                    if (statusText.Length > 0)
+                    {
+                        // Line breaks become spaces so the text stays on one grid line.
+                        e.Row.Cells["AppointmentText"].Value =
+                            e.Row.Cells["Description"].Value.ToString().Replace('\n', ' ') + statusText;
+                    }
+                    else {
+                        e.Row.Cells["AppointmentText"].Value =
+                            e.Row.Cells["Description"].Value.ToString().Replace('\n', ' ');
+                    }
+
+                    e.Row.Cells["EmployeeNo"].ToolTipText = e.Row.Cells["DisplayedName"].Value.ToString();
+                    e.Row.Cells["Shortname"].ToolTipText = e.Row.Cells["Fullname"].Value.ToString();
+
+                    //Convert deliverymessagetype
+                    string deliveryMessageType = frmPrintRecallCard.GetDeliveryMessageTypeText((DeliveryMessageType) short.Parse(e.Row.Cells["DeliveryMessageType"].Value.ToString()));
+                    e.Row.Cells["DType"].Value = deliveryMessageType;
+
+                    //Convert date, preventing loading of seconds
+                    string regDate = e.Row.Cells["RegDate"].Value.ToString();
+                    // Drops the last three characters, which removes the seconds. A value ending
+                    // "14:35:07" is shown ending "14:35".
+                    if (!string.IsNullOrEmpty(regDate))
+                    {
+                        e.Row.Cells["RegFirstBookedDate"].Value = regDate.Substring(0, regDate.Length - 3);
+                    }
+
+                    // Sms reminder statuses
+                    SMS_Status status = (SMS_Status)OpusConvertDBNull.NullToShort(e.Row.Cells["SmsReminder1Status"].Value);
+                    e.Row.Cells["SmsReminder1StatusText"].Value = SMS.GetShortStatusText(status);
+                    e.Row.Cells["SmsReminder1StatusText"].Appearance.ForeColor = SMS.GetStatusColor(status);
+
+                    status = (SMS_Status)OpusConvertDBNull.NullToShort(e.Row.Cells["SmsReminder2Status"].Value);
+                    e.Row.Cells["SmsReminder2StatusText"].Value = SMS.GetShortStatusText(status);
+                    e.Row.Cells["SmsReminder2StatusText"].Appearance.ForeColor = SMS.GetStatusColor(status);
+
+                    status = (SMS_Status)OpusConvertDBNull.NullToShort(e.Row.Cells["SmsReminder3Status"].Value);
+                    e.Row.Cells["SmsReminder3StatusText"].Value = SMS.GetShortStatusText(status);
+                    e.Row.Cells["SmsReminder3StatusText"].Appearance.ForeColor = SMS.GetStatusColor(status);
+
+                    status = (SMS_Status)OpusConvertDBNull.NullToShort(e.Row.Cells["SmsPostBookingStatus"].Value);
+                    e.Row.Cells["SmsPostBookingStatusText"].Value = SMS.GetShortStatusText(status);
+                    e.Row.Cells["SmsPostBookingStatusText"].Appearance.ForeColor = SMS.GetStatusColor(status);
+                }
+                else if (e.Row.Band.Index == 1)
+                {
+                    // History rows are shown as cards (see band 1 CardView), and each card gets
+                    // this caption.
+                    e.Row.CardCaption = Properties.Resources.frmAppointments_gridActionHistory;
+
+                    e.Row.ParentRow.CollapseAll();
+
+                    // A history status that matches none of these cases leaves the Action cell
+                    // empty.
+                    switch ((eBookingHistoryType) Convert.ToInt32(e.Row.Cells["Status"].Value))
+                    {
+                        case eBookingHistoryType.MovedPatient:
+                            e.Row.Cells["Action"].Value = Properties.Resources.frmAppointments_gridMovedPatient;
+                            break;
+                        case eBookingHistoryType.MovedClinic:
+                            e.Row.Cells["Action"].Value = Properties.Resources.frmAppointments_gridMovedClinic;
+                            break;
+                        case eBookingHistoryType.MovedQuickCallSystem:
+                            e.Row.Cells["Action"].Value = Properties.Resources.frmAppointments_gridMovedQuickCallSystem;
+                            break;
+                        case eBookingHistoryType.Absentee:
+                            e.Row.Cells["Action"].Value = " - " +Properties.Resources.ResText_Absentee +"!";
+                            e.Row.Appearance.BackColor = Color.Red;
+                            break;
+                        case eBookingHistoryType.CanceledPatient:
+                        case eBookingHistoryType.CanceledClinic:
+                            e.Row.Cells["Action"].Value = " - " +Properties.Resources.ResText_Cancelled;
+                            e.Row.Appearance.BackColor = Color.Gray;
+                            break;
+                    }
+                }
+                else if (e.Row.Band.Index == 2)
+                {
+                    // Band 2 is hidden. Its names show up only when they are appended to the
+                    // parent appointment's text, separated by " * ". The first name gets a leading
+                    // "* ".
+                    if (e.Row.ParentRow.Cells["AppointmentText"].Value.ToString() == "")
+                    {
+                        e.Row.ParentRow.Cells["AppointmentText"].Value = "* " + e.Row.Cells["Name"].Value;
+                    }
+                    else {
+                        e.Row.ParentRow.Cells["AppointmentText"].Value = e.Row.ParentRow.Cells["AppointmentText"].Value +
+                                                                         " * " + e.Row.Cells["Name"].Value;
+                    }
+                }
+            }
+        }
+
         private void ultraGrid1_InitializeLayout(object sender, InitializeLayoutEventArgs e)
         {
             e.Layout.Override.AllowUpdate = DefaultableBoolean.False;

@@ -224,12 +224,14 @@ namespace OPUS.Main
             mnuNewPrint.Name = "mnuNewPrint";
             mnuNewPrint.Size = new System.Drawing.Size(132, 22);
             mnuNewPrint.Text = "New print";
+            mnuNewPrint.Click += new System.EventHandler(mnuNewPrint_Click);
             // 
             // mnuBatchPrint
             // 
             mnuBatchPrint.Name = "mnuBatchPrint";
             mnuBatchPrint.Size = new System.Drawing.Size(132, 22);
             mnuBatchPrint.Text = "Batch print";
+            mnuBatchPrint.Click += new System.EventHandler(mnuBatchPrint_Click);
             // 
             // mnuEmptyHealthDeclaration
             // 

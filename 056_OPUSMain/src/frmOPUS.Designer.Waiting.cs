@@ -172,10 +172,6 @@ namespace OPUS.Main
             mnuSamleregningTrygdekontor22.Click += new System.EventHandler(mnuSamleregningTrygdekontor22_Click);
             // line 236
             mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
-            // line 258
-            mnuNewPrint.Click += new System.EventHandler(mnuNewPrint_Click);
-            // line 265
-            mnuBatchPrint.Click += new System.EventHandler(mnuBatchPrint_Click);
             // line 272
             mnuEmptyHealthDeclaration.Click += new System.EventHandler(mnuEmptyHealthDeclaration_Click);
             // line 281

@@ -461,40 +461,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'UIScheduler' does not contain a definition for 'GetPrintRecallCardsForm' and no accessible extension method 'GetPrintRecallCardsForm' accepting a first argument of type 'UIScheduler' could be found
-        private void OpenPrintRecallCards()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = this.ObjUIScheduler.GetPrintRecallCardsForm();
-                // The form from the scheduler is marked top-level before it is handed to OpenForm.
-                newForm.TopLevel = true;
-                this.OpenForm(newForm, false, false, true);
-                // Appointments are refreshed with a null argument once OpenForm returns.
-                this.ObjUIScheduler.RefreshAppointments(null);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
-        // waits for: 'UIScheduler' does not contain a definition for 'GetBatchBookingsForm' and no accessible extension method 'GetBatchBookingsForm' accepting a first argument of type 'UIScheduler' could be found
-        private void OpenGetBatchBookings()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = this.ObjUIScheduler.GetBatchBookingsForm();
-                newForm.TopLevel = true;
-                this.OpenForm(newForm, false, false, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
         // waits for: The type or namespace name 'frmWaitingListPatient' could not be found
         private void OpenWaitingList(bool showDialog)

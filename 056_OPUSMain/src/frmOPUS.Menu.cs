@@ -616,6 +616,39 @@ namespace OPUS.Main
                 return null;
             }
         }
+
+        private void OpenPrintRecallCards()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = this.ObjUIScheduler.GetPrintRecallCardsForm();
+                // The form from the scheduler is marked top-level before it is handed to OpenForm.
+                newForm.TopLevel = true;
+                this.OpenForm(newForm, false, false, true);
+                // Appointments are refreshed with a null argument once OpenForm returns.
+                this.ObjUIScheduler.RefreshAppointments(null);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenGetBatchBookings()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = this.ObjUIScheduler.GetBatchBookingsForm();
+                newForm.TopLevel = true;
+                this.OpenForm(newForm, false, false, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
     #endregion frmOPUS
 }

@@ -464,17 +464,7 @@ namespace OPUS.Main
             OpenSetupWorkstationAccountingLink();
         }
 
-        // waits for: The name 'OpenPrintRecallCards' does not exist in the current context
-        private void mnuNewPrint_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenPrintRecallCards();
-        }
 
-        // waits for: The name 'OpenGetBatchBookings' does not exist in the current context
-        private void mnuBatchPrint_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            OpenGetBatchBookings();
-        }
 
         // waits for: The name 'BackupDatabase' does not exist in the current context
         private void mnuBackupDatabase_Click(System.Object sender, System.EventArgs e)

@@ -772,5 +772,15 @@ namespace OPUS.Main
         {
             OpenAppointments();
         }
+
+        private void mnuNewPrint_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenPrintRecallCards();
+        }
+
+        private void mnuBatchPrint_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            OpenGetBatchBookings();
+        }
     }
 }
