@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of MainOpus.2.vb; they wait for the forms/reports Avtrykk, InngGiro2, frmOmsetn (issues 14, 15); members of left-out code ComputerID, PrintCAT, PrintInvoice, PrintKvitteringIs, PrintMiniCAT, PrintMiniKvittering, PrintMiniKvitteringIs; what stands nowhere: DoRefreshDentalForms.
+' Re-checked s6-e4 (the receipt prints PrintKvitteringIs/PrintMiniKvittering/PrintMiniKvitteringIs build now): StartBetaling waits for frmFaktKont, StartDagsoppgjør for frmOmsetn, LagKvittering for PrintSKvitto.
 Imports OPUS.UI.General
 Imports OPUS.Global
 
@@ -107,13 +108,6 @@ Err_:
         Call OpenMDIChild(New OPUS.Original.frmOmsetn)
 
     End Sub
-
-    Public Sub StartAvtrykk()
-
-        Dim frmAvtrykk As New Avtrykk
-        frmAvtrykk.ShowDialog()
-    End Sub
-
     Public Sub LagKvittering(ByVal jrID As Integer, ByVal Spes As Boolean, Optional ByVal kopia As Boolean = False, Optional ByVal bReceiptAgaintInvoice As Boolean = False)
         On Error GoTo ERR_
         Dim bMiniKvitteing As Boolean = False

@@ -69,6 +69,7 @@ namespace OPUS.UI.Scheduler
         private bool _displayToolTipColumnDates = true;
         private bool _displayToolTipColumnHeaderDates = true;
         private bool _displayToolTipTime = true;
+        private eColorToDisplay _colorToDisplay;
         private UIScheduler _objUI;
 
         private Cursor MyNormalCursor = Cursors.Default;
@@ -180,20 +181,49 @@ namespace OPUS.UI.Scheduler
             set { _displayColumnFooter = value; }
         }
 
-        // Written from its callers (EmpDayUI, frmBooking, SchedulerUI's row-height menu): the row-height choice
-        // that IniGrid reads as _rowHeightIndex (heightAuto fits the rows to the area). heightN gives N times the
-        // grid's first height (its defaults: height1 and 3 pixels per five-minute row).
+        // Other versions' names over the same fields, as frmBooking's InitializeComponent and IniAppGrid set them.
+        public bool DisplayColumnHeader
+        {
+            get { return _displayColumnHeader; }
+            set { _displayColumnHeader = value; }
+        }
+
+        public bool DisplayToolTipColumn
+        {
+            get { return _displayToolTipColumn; }
+            set { _displayToolTipColumn = value; }
+        }
+
+        public bool DisplayToolTipColumnDates
+        {
+            get { return _displayToolTipColumnDates; }
+            set { _displayToolTipColumnDates = value; }
+        }
+
+        public bool DisplayToolTipColumnHeaderDates
+        {
+            get { return _displayToolTipColumnHeaderDates; }
+            set { _displayToolTipColumnHeaderDates = value; }
+        }
+
+        public bool DisplayToolTipTime
+        {
+            get { return _displayToolTipTime; }
+            set { _displayToolTipTime = value; }
+        }
+
+        /// <summary>The row height choice that the layout reads (height1 ... heightAuto).</summary>
         public eRowHeight RowHeight
         {
             get { return _rowHeightIndex; }
-            set
-            {
-                _rowHeightIndex = value;
-                if (value != eRowHeight.heightAuto)
-                    _rowHeight = (byte)((int)value * 3 * (int)RowTime);
-                IniGrid();
-                Invalidate();
-            }
+            set { _rowHeightIndex = value; }
+        }
+
+        /// <summary>The planner's colouring of bookings (SchedulerUI's IniPlannerSettings and frmBooking set it).</summary>
+        public eColorToDisplay ColorToDisplay
+        {
+            get { return _colorToDisplay; }
+            set { _colorToDisplay = value; }
         }
 
         public bool DisplayTimeLine

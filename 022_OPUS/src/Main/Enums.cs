@@ -187,7 +187,9 @@ namespace OPUS.Main
         Spanish = 0x10000,
         // 032's PriceListUI deletes empty prices on the server before loading the price lists in this country; no
         // value in the first commit: new bit that no OpusBuild flag uses.
-        Azerbadjan = 0x20000
+        Azerbadjan = 0x20000,
+        // 055's frmBooking.
+        dk = Denmark
     }
 
     [Serializable]
@@ -296,9 +298,13 @@ namespace OPUS.Main
         Clinical = 2097152,
         // 055's frmScheduler loads company-specific report texts in the Danish Dalnovik build; stands nowhere: new bit.
         Dalnovik = 4194304,
+        // 055's frmBooking shows pride providers and resource-type rules in these minor types; they stand nowhere: new bits.
+        Scheduler = 8388608,
+        Planner = 16777216,
+        Opus = 33554432,
         // 055's frmPrintRecallCard takes the company's report texts for the Norwegian patient recall type; stands
         // nowhere: new bit.
-        PatientRecall = 8388608,
+        PatientRecall = 67108864,
         // 055's rptRecallCard: the same Norwegian type, whose recall cards take the report texts (type 100) of the
         // card's business, as the form takes the active business's.
         DentalPro = PatientRecall
@@ -440,6 +446,8 @@ namespace OPUS.Main
         Active = 16384,
         // Written from 056's frmOPUS SetPermissions (and 032, 018, 055): Edit is the right to modify; Print is a right of its own, an unused bit, new.
         Edit = Modify,
+        // 055's frmBooking: the right to change SMS templates, the right to modify.
+        UpdateAccess = Modify,
         Print = -32768, // the top bit of the short
         // 007's FKassen designer ties five panels to Hide; no bit is left and the first commit gives it no value:
         // it asks no right (NotSet), so the panels stay as the designer made them.

@@ -57,6 +57,9 @@ namespace OPUS.Main
         BusinessQuickPlanPreblockModelList = EmployeeBusiness,
         // LoadComboBox's plain quick-plan list: read at the setting's own scope, never sent; new, the next unused number.
         QuickPlanTreatmentList = 27,
+        // 055's frmBooking reads setting 8002/1 (the price list) under this name; 070's OpusDBPredef seeds it with
+        // setting type 10.
+        StandardOption = GroupEconomic,
         // 055's frmPrintRecallCard reads its recall card settings at this scope: 070 seeds them (group 13000) with
         // setting type 5, and the form saves them with the owner-less SaveSetting, which writes at the seeded type.
         Global = User
