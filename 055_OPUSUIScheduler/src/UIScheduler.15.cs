@@ -682,6 +682,22 @@ namespace OPUS.UI.Scheduler
                 RefreshAppointments(parentForm);
             }
         }
+
+        public void OpenEmployeeDay(Form parent)
+        {
+            var tmp = new EmpDayUI(this);
+            tmp.Display(parent);
+        }
+
+        public Form GetPrintRecallCardsForm()
+        {
+            return new frmPrintRecallCard();
+        }
+
+        public Form GetBatchBookingsForm()
+        {
+            return new frmGetBatchBookings(BatchObjectType.BatchPrint);
+        }
     }
 
     #endregion

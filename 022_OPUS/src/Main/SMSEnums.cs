@@ -266,7 +266,9 @@ namespace OPUS.Main
         // 055's frmBooking's SMS choices: the booking, thank-you (after the visit) and sales offer messages.
         BookingBySms = Booking,
         ThankYouForVisitingSms = POST_Booking,
-        SalesOfferSMS = SalesOffer
+        SalesOfferSMS = SalesOffer,
+        // 055's frmPrintRecallCard fetches the supplier's recall SMS template under this name: the recall message.
+        PatientRecall = Recall
     }
 
     [Serializable]

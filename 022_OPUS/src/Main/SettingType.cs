@@ -59,6 +59,9 @@ namespace OPUS.Main
         QuickPlanTreatmentList = 27,
         // 055's frmBooking reads setting 8002/1 (the price list) under this name; 070's OpusDBPredef seeds it with
         // setting type 10.
-        StandardOption = GroupEconomic
+        StandardOption = GroupEconomic,
+        // 055's frmPrintRecallCard reads its recall card settings at this scope: 070 seeds them (group 13000) with
+        // setting type 5, and the form saves them with the owner-less SaveSetting, which writes at the seeded type.
+        Global = User
     }
 }
