@@ -290,19 +290,6 @@ namespace OPUS.UI.Dental
             return SystemGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V4(businessID, clinicID);
         }
 
-        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID, Guid requestID)
-        {
-            return SystemGlobal.Instance().DentalWebService.ProcessClaimResponses_V4(businessID, clinicID, requestID);
-        }
-
-        /// <summary>
-        /// Anropar metoden som plockar äskandesvar för klinik. V4
-        /// </summary>
-        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID)
-        {
-            return SystemGlobal.Instance().DentalWebService.ProcessClaimResponses_V4(businessID, clinicID);
-        }
-
         /// <summary>
         /// Kallar på metoden för att skicka en ny begäran gentemot Försäkringskassans Tandvårdsförsäkring V4
         /// </summary>

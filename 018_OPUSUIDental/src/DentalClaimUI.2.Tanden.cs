@@ -217,5 +217,18 @@ namespace OPUS.UI.Dental
 
 
 
+
+        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID, Guid requestID)
+        {
+            return SystemGlobal.Instance().DentalWebService.ProcessClaimResponses_V4(businessID, clinicID, requestID);
+        }
+
+        /// <summary>
+        /// Anropar metoden som plockar äskandesvar för klinik. V4
+        /// </summary>
+        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID)
+        {
+            return SystemGlobal.Instance().DentalWebService.ProcessClaimResponses_V4(businessID, clinicID);
+        }
     }
 }

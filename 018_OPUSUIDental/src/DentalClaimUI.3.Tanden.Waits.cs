@@ -220,14 +220,5 @@ namespace OPUS.UI.Dental
             }
         }
 
-        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID, Guid requestID)
-        {
-            return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V5(businessID, clinicID, requestID);
-        }
-
-        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID)
-        {
-            return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V5(businessID, clinicID);
-        }
     }
 }

@@ -589,5 +589,15 @@ string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount,
             else
                 return null;
         }
+
+        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID, Guid requestID)
+        {
+            return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V5(businessID, clinicID, requestID);
+        }
+
+        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID)
+        {
+            return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V5(businessID, clinicID);
+        }
     }
 }

@@ -16,28 +16,6 @@ namespace OPUS.UI.Dental
 {
     public partial class UISeTVR2008 : BaseUI
     {
-        /// <summary>
-        /// This method if for respond processing of all types for requestID and patientID.
-        /// </summary>
-        /// <param name="businessID"></param>
-        /// <param name="clinicID"></param>
-        /// <returns></returns>
-        public DataSet ProcessClaimResponses_V7(int businessID, string clinicID, Guid requestID)
-        {
-            return _opusGlb.DentalWebService.ProcessClaimResponses_V7(businessID, clinicID, requestID);
-        }
-
-        /// <summary>
-        /// This method if for respond processing of all types for all patients.
-        /// </summary>
-        /// <param name="businessID"></param>
-        /// <param name="clinicID"></param>
-        /// <returns></returns>
-        public DataSet ProcessClaimResponses_V7(int businessID, string clinicID)
-        {
-            return _opusGlb.DentalWebService.ProcessClaimResponses_V7(businessID, clinicID);
-        }
-
         public Guid TandenPreAssessmentClaimRequest_V7(string organizationNumber, ref DataSet dsToValidate)
         {
             if (_opusGlb.CheckIfCustomerIsSelected(ActorType.Patient))

@@ -767,5 +767,27 @@ namespace OPUS.UI.Dental
             }
             return null;
         }
+
+        /// <summary>
+        /// This method if for respond processing of all types for requestID and patientID.
+        /// </summary>
+        /// <param name="businessID"></param>
+        /// <param name="clinicID"></param>
+        /// <returns></returns>
+        public DataSet ProcessClaimResponses_V7(int businessID, string clinicID, Guid requestID)
+        {
+            return _opusGlb.DentalWebService.ProcessClaimResponses_V7(businessID, clinicID, requestID);
+        }
+
+        /// <summary>
+        /// This method if for respond processing of all types for all patients.
+        /// </summary>
+        /// <param name="businessID"></param>
+        /// <param name="clinicID"></param>
+        /// <returns></returns>
+        public DataSet ProcessClaimResponses_V7(int businessID, string clinicID)
+        {
+            return _opusGlb.DentalWebService.ProcessClaimResponses_V7(businessID, clinicID);
+        }
     }
 }

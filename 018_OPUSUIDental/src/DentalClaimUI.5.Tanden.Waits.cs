@@ -43,16 +43,6 @@ namespace OPUS.UI.Dental
             return _opusGlb.DentalWebService.ProcessDentalCareContractResponses_V8(businessID, clinicID);
         }
 
-        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID, Guid requestID)
-        {
-            return _opusGlb.DentalWebService.ProcessClaimResponses_V8(businessID, clinicID, requestID);
-        }
-
-        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID)
-        {
-            return _opusGlb.DentalWebService.ProcessClaimResponses_V8(businessID, clinicID);
-        }
-
         /// <summary>
         /// Stamps clinic, provider, tooth, ATB/STB and high-cost values onto the first
         /// SeClaimMessage row and validates it. Returns null when the dataset holds no claim row.

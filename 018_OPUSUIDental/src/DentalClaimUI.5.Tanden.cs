@@ -362,5 +362,15 @@ namespace OPUS.UI.Dental
         }
 
 
+
+        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID, Guid requestID)
+        {
+            return _opusGlb.DentalWebService.ProcessClaimResponses_V8(businessID, clinicID, requestID);
+        }
+
+        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID)
+        {
+            return _opusGlb.DentalWebService.ProcessClaimResponses_V8(businessID, clinicID);
+        }
     }
 }

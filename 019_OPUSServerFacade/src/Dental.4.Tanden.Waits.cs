@@ -91,26 +91,6 @@ namespace OPUS.Server.Facade
             }
 
             /// <summary>
-            /// This overload adds a request ID. The other overload with the same name passes only
-            /// the business and clinic.
-            /// </summary>
-            public DataSet ProcessClaimResponses_V4(int businessID, string clinicID, Guid requestID)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.ProcessClaimResponses_V4(businessID, clinicID, requestID);
-            }
-
-            public DataSet ProcessClaimResponses_V4(int businessID, string clinicID)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.ProcessClaimResponses_V4(businessID, clinicID);
-            }
-
-            /// <summary>
             /// onlyNonSubmitted is passed through to decide which earlier claims are counted. The
             /// returned count comes straight from the facade.
             /// </summary>

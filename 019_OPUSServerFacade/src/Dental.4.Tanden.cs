@@ -515,5 +515,25 @@ namespace OPUS.Server.Facade
             return tFacade.SaveDentalCareContract_V5(dsToSave);
         }
 
+
+            /// <summary>
+            /// This overload adds a request ID. The other overload with the same name passes only
+            /// the business and clinic.
+            /// </summary>
+            public DataSet ProcessClaimResponses_V4(int businessID, string clinicID, Guid requestID)
+            {
+                TandenFacade tFacade = new TandenFacade();
+                tFacade.LoginInfo = this.LoginInfo;
+
+                return tFacade.ProcessClaimResponses_V4(businessID, clinicID, requestID);
+            }
+
+            public DataSet ProcessClaimResponses_V4(int businessID, string clinicID)
+            {
+                TandenFacade tFacade = new TandenFacade();
+                tFacade.LoginInfo = this.LoginInfo;
+
+                return tFacade.ProcessClaimResponses_V4(businessID, clinicID);
+            }
     }
 }

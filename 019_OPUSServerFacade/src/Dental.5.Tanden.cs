@@ -507,5 +507,27 @@ namespace OPUS.Server.Facade
                 recordTextPatient, recordTextTVR, userID,
                 claimAmount, atbAmount, preassessment, stbAmount);
         }
+
+        /// <summary>
+        /// Without a request ID, the data layer decides which pending responses to process. The
+        /// overload below narrows processing to a single request.
+        /// </summary>
+        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID)
+        {
+
+            TandenFacade facade = new TandenFacade();
+            facade.LoginInfo = LoginInfo;
+            return facade.ProcessClaimResponses_V5(businessID, clinicID);
+
+        }
+
+        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID, Guid requestID)
+        {
+
+            TandenFacade facade = new TandenFacade();
+            facade.LoginInfo = LoginInfo;
+            return facade.ProcessClaimResponses_V5(businessID, clinicID, requestID);
+
+        }
     }
 }

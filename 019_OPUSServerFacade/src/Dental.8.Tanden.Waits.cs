@@ -11,24 +11,6 @@ namespace OPUS.Server.Facade
 {
   public partial class Dental : Base
     {
-    public DataSet ProcessClaimResponses_V7(int businessID, string clinicID)
-    {
-      DataAccess.Dental.TandenFacade df = new OPUS.DataAccess.Dental.TandenFacade();
-      df.LoginInfo = this.LoginInfo;
-      return df.ProcessClaimResponses_V7(businessID, clinicID);
-    }
-
-    /// <summary>
-    /// This overload narrows processing to one request GUID. The two-argument overload above passes
-    /// no request ID at all.
-    /// </summary>
-    public DataSet ProcessClaimResponses_V7(int businessID, string clinicID, Guid requestID)
-    {
-      DataAccess.Dental.TandenFacade df = new OPUS.DataAccess.Dental.TandenFacade();
-      df.LoginInfo = this.LoginInfo;
-      return df.ProcessClaimResponses_V7(businessID, clinicID, requestID);
-    }
-
     public void TandenStatisticalVisitRequest_V7(string strUserSSN, int businessID, string organizationNo, string clinicID, string country, string displayedPersonalNo, string euCertificate, string passportNo, DataRowView row, DataSet dataset)
     {
       DataAccess.Dental.TandenFacade f = new OPUS.DataAccess.Dental.TandenFacade();

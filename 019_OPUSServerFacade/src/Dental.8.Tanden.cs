@@ -518,5 +518,23 @@ namespace OPUS.Server.Facade
       f.LoginInfo = this.LoginInfo;
       return f.FileSendAttachment_V7(businessID, clinicId, orgNumber, userId, filename, contentType, base64Content, externalId, transactionid, endflag, requestId, cert);
     }
+
+    public DataSet ProcessClaimResponses_V7(int businessID, string clinicID)
+    {
+      DataAccess.Dental.TandenFacade df = new OPUS.DataAccess.Dental.TandenFacade();
+      df.LoginInfo = this.LoginInfo;
+      return df.ProcessClaimResponses_V7(businessID, clinicID);
+    }
+
+    /// <summary>
+    /// This overload narrows processing to one request GUID. The two-argument overload above passes
+    /// no request ID at all.
+    /// </summary>
+    public DataSet ProcessClaimResponses_V7(int businessID, string clinicID, Guid requestID)
+    {
+      DataAccess.Dental.TandenFacade df = new OPUS.DataAccess.Dental.TandenFacade();
+      df.LoginInfo = this.LoginInfo;
+      return df.ProcessClaimResponses_V7(businessID, clinicID, requestID);
+    }
     }
 }

@@ -16,28 +16,6 @@ namespace OPUS.Server.Facade
 {
 	public partial class Dental: OPUS.Server.Facade.Base
     {
-		/// <summary>
-		/// Process Claim Responses
-		/// </summary>
-		public System.Data.DataSet ProcessClaimResponses_V8(int businessID, string clinicID)
-		{
-			TandenFacade fkFacade = new TandenFacade();
-			fkFacade.LoginInfo = this.LoginInfo;
-
-			return fkFacade.ProcessClaimResponses_V8(businessID, clinicID);
-		}
-
-		/// <summary>
-		/// Process Claim Responses
-		/// </summary>
-		public System.Data.DataSet ProcessClaimResponses_V8(int businessID, string clinicID, Guid requestID)
-		{
-			TandenFacade fkFacade = new TandenFacade();
-			fkFacade.LoginInfo = this.LoginInfo;
-
-			return fkFacade.ProcessClaimResponses_V8(businessID, clinicID, requestID);
-		}
-
 		public System.Data.DataSet ProcessDentalCareContractResponses_V8(int businessID, string clinicID)
 		{
 			TandenFacade fkFacade = new TandenFacade();

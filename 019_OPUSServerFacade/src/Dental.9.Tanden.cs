@@ -558,5 +558,27 @@ namespace OPUS.Server.Facade
 
 			fkFacade.CheckPatients_V8(actors, businessID, clinicID, userSSN, orgNo, alwaysCheck);
 		}
+
+		/// <summary>
+		/// Process Claim Responses
+		/// </summary>
+		public System.Data.DataSet ProcessClaimResponses_V8(int businessID, string clinicID)
+		{
+			TandenFacade fkFacade = new TandenFacade();
+			fkFacade.LoginInfo = this.LoginInfo;
+
+			return fkFacade.ProcessClaimResponses_V8(businessID, clinicID);
+		}
+
+		/// <summary>
+		/// Process Claim Responses
+		/// </summary>
+		public System.Data.DataSet ProcessClaimResponses_V8(int businessID, string clinicID, Guid requestID)
+		{
+			TandenFacade fkFacade = new TandenFacade();
+			fkFacade.LoginInfo = this.LoginInfo;
+
+			return fkFacade.ProcessClaimResponses_V8(businessID, clinicID, requestID);
+		}
     }
 }

@@ -1,4 +1,7 @@
+using System;
+using System.Data;
 using System.IO;
+using System.Reflection;
 using System.Xml.Serialization;
 using Xunit;
 using V6 = OPUS.DataAccess.Dental.TandenV6;
@@ -30,6 +33,60 @@ namespace OPUS.Core.Tests
             Assert.Equal("c-1", claim.requestid);
             Assert.Equal("2", Assert.Single(claim.failedreimbursement).itemid);
             Assert.Equal("Saknar underlag", claim.failedreimbursement[0].reimbursementcomment);
+        }
+    
+
+        static object Call(object facade, string name, params object[] args)
+        {
+            foreach (MethodInfo m in typeof(OPUS.DataAccess.Dental.TandenFacade).GetMethods(BindingFlags.NonPublic | BindingFlags.Instance))
+                if (m.Name == name && m.GetParameters().Length == args.Length &&
+                    (args.Length < 2 || m.GetParameters()[1].ParameterType == args[1].GetType()))
+                    return m.Invoke(facade, args);
+            throw new MissingMethodException(name);
+        }
+
+        [Fact]
+        public void AV7ClaimAnswerListingFailedReimbursementsIsStoredAsADeniedClaim()
+        {
+            var facade = new OPUS.DataAccess.Dental.TandenFacade();
+            var ds = new DataSet();
+            ds.Tables.Add("ClaimResponse");
+            ds.Tables["ClaimResponse"].Columns.Add("RequestID", typeof(Guid));
+            ds.Tables["ClaimResponse"].Columns.Add("ClaimID", typeof(string));
+            ds.Tables["ClaimResponse"].Columns.Add("ClaimAmount", typeof(decimal));
+            ds.Tables["ClaimResponse"].Columns.Add("ClaimStatus", typeof(string));
+            ds.Tables["ClaimResponse"].Columns.Add("ReceivedTime", typeof(DateTime));
+            ds.Tables.Add("ItemResult");
+            ds.Tables["ItemResult"].Columns.Add("RequestID", typeof(Guid));
+            ds.Tables["ItemResult"].Columns.Add("ItemID", typeof(int));
+            ds.Tables["ItemResult"].Columns.Add("ItemStatus", typeof(string));
+            ds.Tables["ItemResult"].Columns.Add("ReimbursementComment", typeof(string));
+            var stored = new DataTable();
+            stored.Columns.Add("ReceivedTime", typeof(DateTime));
+            DataRow message = stored.Rows.Add(new DateTime(2024, 5, 2));
+            var paid = new V7.ClaimResponseType { requestid = Guid.NewGuid().ToString(), claimid = "41", claimamount = "" };
+            var denied = new V7.ClaimResponseType
+            {
+                requestid = Guid.NewGuid().ToString(), claimid = "42", claimamount = "",
+                failedreimbursement = new[] { new V7.ReimbursementType { itemid = "7", reimbursementcomment = "Saknar underlag" } }
+            };
+
+            foreach (var answer in new[] { paid, denied })
+                Call(facade, "AddClaimResponseRow_V7", new object[] { ds, answer, message });
+
+            DataRowCollection rows = ds.Tables["ClaimResponse"].Rows;
+            Assert.Equal((short)OPUS.Main.FKResponseResultType.OK, Call(facade, "GetFKResponseResultType_V7", rows[0]["ClaimStatus"].ToString()));
+            Assert.Equal((short)OPUS.Main.FKResponseResultType.NotOk, Call(facade, "GetFKResponseResultType_V7", rows[1]["ClaimStatus"].ToString()));
+            Assert.Equal("D", ds.Tables["ItemResult"].Rows[0]["ItemStatus"]);
+        }
+
+        [Fact]
+        public void TheV4ChainStoresEachFKClaimStatusUnderTheNumberItsSiblingsStore()
+        {
+            var facade = new OPUS.DataAccess.Dental.TandenFacade();
+            foreach (string status in new[] { "A", "1", "D", "2", "3", "P", "M", "S", "X" })
+                Assert.Equal(Call(facade, "GetFKResponseResultType_V6", status),
+                    Convert.ToInt16(Call(facade, "GetFKResponseResultType_V4", status)));
         }
     }
 }

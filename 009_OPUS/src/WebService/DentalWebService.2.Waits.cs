@@ -20,27 +20,6 @@ namespace OPUS.WebService
 	public partial class DentalWebService : BaseServer
     {
         [WebMethod]
-        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID)
-        {
-            // This processes the stored claim responses for the clinic; the overload below narrows
-            // it to one request.
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = this.LoginInfo;
-
-            return dental.ProcessClaimResponses_V8(businessID, clinicID);
-        }
-
-        [WebMethod]
-        public DataSet ProcessClaimResponses_V8(int businessID, string clinicID, Guid requestID)
-        {
-            // requestID is the Guid returned when the request was sent.
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = this.LoginInfo;
-
-            return dental.ProcessClaimResponses_V8(businessID, clinicID, requestID);
-        }
-
-        [WebMethod]
         public DataSet ProcessDentalCareContractResponses_V8(int businessID, string clinicID)
         {
             OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();

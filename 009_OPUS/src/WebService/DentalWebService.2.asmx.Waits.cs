@@ -22,22 +22,6 @@ namespace OPUS.WebService
     public partial class DentalWebService : BaseServer
     {
         [WebMethod(Description = "")]
-        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID) {
-            Server.Facade.Dental dental = new Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-
-            return dental.ProcessClaimResponses_V5(businessID, clinicID);
-        }
-
-        [WebMethod(Description = "")]
-        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID, Guid requestID) {
-            Server.Facade.Dental dental = new Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-
-            return dental.ProcessClaimResponses_V5(businessID, clinicID, requestID);
-        }
-
-        [WebMethod(Description = "")]
         public Guid TandenPreAssessmentClaimRequest_V6(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, String displayedPersonalNo, String euCertificate, String passportNo) {
             Server.Facade.Dental dental = new Server.Facade.Dental();
             dental.LoginInfo = LoginInfo;

@@ -598,5 +598,21 @@ namespace OPUS.WebService {
             // happens there.
             return dental.GetClaimMessageByClinicID_V5(clinicID);
         }
+
+        [WebMethod(Description = "")]
+        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID) {
+            Server.Facade.Dental dental = new Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+
+            return dental.ProcessClaimResponses_V5(businessID, clinicID);
+        }
+
+        [WebMethod(Description = "")]
+        public DataSet ProcessClaimResponses_V5(int businessID, string clinicID, Guid requestID) {
+            Server.Facade.Dental dental = new Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+
+            return dental.ProcessClaimResponses_V5(businessID, clinicID, requestID);
+        }
     }
 }

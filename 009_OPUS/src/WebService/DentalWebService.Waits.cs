@@ -34,24 +34,5 @@ namespace OPUS.WebService
             return dental.TandenGetSubmitClaimResponse_V7(businessID);
         }
 
-        /// <summary>
-        /// The overload with requestID narrows processing to one request; this one passes only
-        /// business and clinic.
-        /// </summary>
-        public DataSet ProcessClaimResponses_V7(int businessID, string clinicID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-
-            return dental.ProcessClaimResponses_V7(businessID, clinicID);
-        }
-
-        public DataSet ProcessClaimResponses_V7(int businessID, string clinicID, Guid requestID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-
-            return dental.ProcessClaimResponses_V7(businessID, clinicID, requestID);
-        }
     }
 }

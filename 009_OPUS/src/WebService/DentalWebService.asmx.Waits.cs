@@ -214,24 +214,6 @@ namespace OPUS.WebService
         }
 
         [System.Web.Services.WebMethod]
-        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID)
-        {
-            OServer.Dental service = new OServer.Dental();
-            service.LoginInfo = this.LoginInfo;
-
-            return service.ProcessClaimResponses_V4(businessID, clinicID);
-        }
-
-        [System.Web.Services.WebMethod]
-        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID, Guid requestID)
-        {
-            OServer.Dental service = new OServer.Dental();
-            service.LoginInfo = this.LoginInfo;
-
-            return service.ProcessClaimResponses_V4(businessID, clinicID, requestID);
-        }
-
-        [System.Web.Services.WebMethod]
         public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
         {
             OServer.Dental service = new OServer.Dental();

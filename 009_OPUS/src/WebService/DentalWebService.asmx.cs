@@ -489,5 +489,23 @@ namespace OPUS.WebService
 
             service.UpdateSeFkPatientActorRecordMessage_V4(patientID, recordMessageStartTreatment, recordMessageHighCost);
         }       
+
+        [System.Web.Services.WebMethod]
+        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.ProcessClaimResponses_V4(businessID, clinicID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet ProcessClaimResponses_V4(int businessID, string clinicID, Guid requestID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.ProcessClaimResponses_V4(businessID, clinicID, requestID);
+        }
     }
 }

@@ -695,5 +695,25 @@ namespace OPUS.WebService
             // reference.
             return dental.TandenUpdateSubscription_V7(personIdentityNumber, businessID, organizationNumber, ref ds, country, displayedPersonalNo, euCertificate, passportNo);
         }
+
+        /// <summary>
+        /// The overload with requestID narrows processing to one request; this one passes only
+        /// business and clinic.
+        /// </summary>
+        public DataSet ProcessClaimResponses_V7(int businessID, string clinicID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+
+            return dental.ProcessClaimResponses_V7(businessID, clinicID);
+        }
+
+        public DataSet ProcessClaimResponses_V7(int businessID, string clinicID, Guid requestID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+
+            return dental.ProcessClaimResponses_V7(businessID, clinicID, requestID);
+        }
     }
 }

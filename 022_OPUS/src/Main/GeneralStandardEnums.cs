@@ -150,7 +150,18 @@ namespace OPUS.Main
         NB = NotOk,
         NF = FKInternalError,
         ERROR_ = TechnicalError,
-        MANUALHANDLE = ManualHandling
+        MANUALHANDLE = ManualHandling,
+        // The names 022's ProcessClaimResponses_V4 (Tanden.ProcessClaims.V2.cs) gives the FK claim statuses; its
+        // siblings _V2/_V3/_V6/_V7 store the same statuses as numbers: A/1 -> 1, M -> 4, P -> 5, S -> 6
+        Ok = OK,
+        Makulated = ManualHandling,
+        Published = PartiallyApproved,
+        NoStatusFound = PartOfSubscription,
+        // The names 022's GetFKResponseResultType_V8 (TandenFacade.8.Waits.cs) gives the statuses "3", "S" and "L",
+        // with the numbers its siblings _V6/_V7 store for them
+        PartOk = 3,
+        PreAssessmentDenied = PartOfSubscription,
+        PreAssessmentOk = StatusLDeclinedDueToLateSubmission
     }
 
     public enum FKRfrStatus
