@@ -187,21 +187,6 @@ namespace OPUS.UI.Dental
             }
         }
 
-        public FKResponseResultType TandenGetMessage_V5(string organizationNo, string clinicID, int businessID, Guid requestID, bool saveToDB)
-        {
-            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V5(businessID, organizationNo, clinicID, requestID, saveToDB);
-        }
-
-        public int TandenGetMessage_V5(string organizationNo, string clinicID, int businessID, Guid requestID)
-        {
-            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V5(businessID, organizationNo, clinicID, requestID);
-        }
-
-        public int TandenGetMessage_V5(string organizationNo, string clinicID, int businessID)
-        {
-            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V5(businessID, organizationNo, clinicID);
-        }
-
         /// <summary>
         /// Test connectivity
         /// </summary>

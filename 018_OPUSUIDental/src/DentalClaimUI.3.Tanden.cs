@@ -599,5 +599,20 @@ string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount,
         {
             return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V5(businessID, clinicID);
         }
+
+        public FKResponseResultType TandenGetMessage_V5(string organizationNo, string clinicID, int businessID, Guid requestID, bool saveToDB)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V5(businessID, organizationNo, clinicID, requestID, saveToDB);
+        }
+
+        public int TandenGetMessage_V5(string organizationNo, string clinicID, int businessID, Guid requestID)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V5(businessID, organizationNo, clinicID, requestID);
+        }
+
+        public int TandenGetMessage_V5(string organizationNo, string clinicID, int businessID)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V5(businessID, organizationNo, clinicID);
+        }
     }
 }

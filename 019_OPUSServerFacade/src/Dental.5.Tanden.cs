@@ -529,5 +529,58 @@ namespace OPUS.Server.Facade
             return facade.ProcessClaimResponses_V5(businessID, clinicID, requestID);
 
         }
+
+        /// <summary>
+        /// Send GetMessage2 Request to MHA and returns the number of
+        /// transactions parsed.
+        /// </summary>
+        /// <param name="strUserSSN">User SSN</param>
+        /// <param name="businessID">Company n. Salt BusinessID</param>
+        /// <param name="organizationNumber">Org n. (for clinicID)</param>
+        /// <returns>Number o transactions parsed.</returns>
+        public int TandenGetMessage_V5(string strUserSSN, int businessID, string organizationNumber, string clinicID)
+        {
+
+            TandenFacade facade = new TandenFacade();
+            facade.LoginInfo = LoginInfo;
+            return facade.TandenGetMessage_V5(strUserSSN, businessID, organizationNumber, clinicID);
+
+        }
+
+        /// <summary>
+        /// Send GetMessage2 Request to MHA and returns the number of
+        /// transactions parsed.
+        /// </summary>
+        /// <param name="strUserSSN">User SSN</param>
+        /// <param name="businessID">Company n. Salt BusinessID</param>
+        /// <param name="organizationNumber">Org n. (for clinicID)</param>
+        /// <param name="requestID">RequestID</param>
+        /// <returns>Number o transactions parsed.</returns>
+        public int TandenGetMessage_V5(string strUserSSN, int businessID, string organizationNumber, string clinicID, Guid requestID)
+        {
+
+            TandenFacade facade = new TandenFacade();
+            facade.LoginInfo = LoginInfo;
+            return facade.TandenGetMessage_V5(strUserSSN, businessID, organizationNumber, clinicID, requestID);
+
+        }
+
+        /// <summary>
+        /// Send GetMessage2 Request to MHA and returns the response result.
+        /// </summary>
+        /// <param name="strUserSSN">User SSN</param>
+        /// <param name="businessID">Company n. Salt BusinessID</param>
+        /// <param name="organizationNumber">Org n. (for clinicID)</param>
+        /// <returns>Response result.</returns>
+        public FKResponseResultType TandenGetMessage_V5(string strUserSSN, int businessID, string organizationNumber, string clinicID, Guid requestID, bool saveToDB)
+        {
+
+            // Only this overload takes saveToDB and returns the response result instead of a
+            // transaction count.
+            TandenFacade facade = new TandenFacade();
+            facade.LoginInfo = LoginInfo;
+            return facade.TandenGetMessage_V5(strUserSSN, businessID, organizationNumber, clinicID, requestID, saveToDB);
+
+        }
     }
 }

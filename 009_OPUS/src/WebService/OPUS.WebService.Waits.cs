@@ -97,30 +97,6 @@ namespace OPUS.WebService
             return d.TandenTestConnectivity_V5(employeeLicenseIDString, businessID, organizationNo);
         }
 
-        /// <summary>
-        /// This overload fetches messages for the given clinic without a request ID.
-        /// </summary>
-        [WebMethodAttribute()]
-        public int TandenGetMessage_V5(int businessID, string organizationNo, string clinicID)
-        {
-            Server.Facade.Dental d = new Server.Facade.Dental();
-            d.LoginInfo = this.LoginInfo;
-            String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenGetMessage_V5 (employeeLicenseIDString, businessID, organizationNo, clinicID);
-        }
-
-        /// <summary>
-        /// This overload adds a specific request ID to the fetch.
-        /// </summary>
-        [WebMethodAttribute()]
-        public int TandenGetMessage_V5(int businessID, string organizationNo, string clinicID, Guid requestID)
-        {
-            Server.Facade.Dental d = new Server.Facade.Dental();
-            d.LoginInfo = this.LoginInfo;
-            String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenGetMessage_V5(employeeLicenseIDString, businessID, organizationNo, clinicID, requestID);
-        }
-
         [WebMethodAttribute()]
         public virtual void TandenCheckPatients_V5(List<int> actors, bool alwaysCheck)
         {
@@ -136,19 +112,6 @@ namespace OPUS.WebService
             // come before the identity number, and alwaysCheck is passed through unchanged.
             d.TandenCheckPatients_V5(actors, businessID, employeeLicenseIDString, organizationNo, alwaysCheck);
 
-        }
-
-        /// <summary>
-        /// When saveToDB is set, the facade is asked to store the fetched response. This overload
-        /// returns the response result instead of an int.
-        /// </summary>
-        [WebMethodAttribute()]
-        public FKResponseResultType TandenGetMessage_V5(int businessID, string organizationNo, string clinicID, Guid requestID, bool saveToDB)
-        {
-            Server.Facade.Dental d = new Server.Facade.Dental();
-            d.LoginInfo = this.LoginInfo;
-            String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenGetMessage_V5(employeeLicenseIDString, businessID, organizationNo, clinicID, requestID, saveToDB);
         }
 
         /// <summary>

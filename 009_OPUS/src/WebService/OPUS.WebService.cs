@@ -598,5 +598,42 @@ namespace OPUS.WebService
             d.LoginInfo = this.LoginInfo;
             return d.CreateStatisticalVisit_V4(patientID, rid, clinicID, teethCount, untreatedTeethCount, cause);
         }
+
+        /// <summary>
+        /// This overload fetches messages for the given clinic without a request ID.
+        /// </summary>
+        [WebMethodAttribute()]
+        public int TandenGetMessage_V5(int businessID, string organizationNo, string clinicID)
+        {
+            Server.Facade.Dental d = new Server.Facade.Dental();
+            d.LoginInfo = this.LoginInfo;
+            String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return d.TandenGetMessage_V5 (employeeLicenseIDString, businessID, organizationNo, clinicID);
+        }
+
+        /// <summary>
+        /// This overload adds a specific request ID to the fetch.
+        /// </summary>
+        [WebMethodAttribute()]
+        public int TandenGetMessage_V5(int businessID, string organizationNo, string clinicID, Guid requestID)
+        {
+            Server.Facade.Dental d = new Server.Facade.Dental();
+            d.LoginInfo = this.LoginInfo;
+            String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return d.TandenGetMessage_V5(employeeLicenseIDString, businessID, organizationNo, clinicID, requestID);
+        }
+
+        /// <summary>
+        /// When saveToDB is set, the facade is asked to store the fetched response. This overload
+        /// returns the response result instead of an int.
+        /// </summary>
+        [WebMethodAttribute()]
+        public FKResponseResultType TandenGetMessage_V5(int businessID, string organizationNo, string clinicID, Guid requestID, bool saveToDB)
+        {
+            Server.Facade.Dental d = new Server.Facade.Dental();
+            d.LoginInfo = this.LoginInfo;
+            String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return d.TandenGetMessage_V5(employeeLicenseIDString, businessID, organizationNo, clinicID, requestID, saveToDB);
+        }
     }
 }

@@ -103,7 +103,16 @@ namespace OPUS.Main
         ReverseClaim = 7,
         SendAttachmentResponse = 8,
         PreAssessmentSTB = 9,
-        ReverseClaim2 = 10
+        ReverseClaim2 = 10,
+        // The names 022's TandenGetMessage_V5 (Rallavik TandenFacade_V4.Waits.cs) stores the answer kinds under; the
+        // readers (GetSubmitClaimResponse_V4, GetAttachmentResponse_V4 ...) read the same answers under these
+        SubmitClaim = Claim,
+        PreAssesmentClaim = PreAssessment,
+        SubscriptionDentalCare = Subscription,
+        PaymentSpecification = Payment,
+        ReverseClaimOrTransferClaim = ReverseClaim2,
+        SendAttachment = SendAttachmentResponse,
+        PreAssessmentSTBP = PreAssessmentSTB
     }
 
     public enum FKResponseResultType
