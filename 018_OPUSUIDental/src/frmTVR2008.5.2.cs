@@ -506,5 +506,45 @@ namespace OPUS.UI.Dental
             }
             base.Dispose(disposing);
         }
+
+        /// <summary>
+        /// Returns Undefined for any service version not listed, which differs from any stored
+        /// result and triggers the processing branch in GetMessage.
+        /// </summary>
+        private FKResponseResultType TandenGetMessage(Guid requestID, string orgNo, string clinicID)
+        {
+            FKResponseResultType result = FKResponseResultType.Undefined;
+
+            if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi52)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi521SP1)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi524SP1)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi4250)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi610)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi74)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+            else if (_opusGlb.App.FKServiceVersion == FKServiceVersion.FKServiceVersionFi80)
+            {
+                result = _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, false);
+            }
+
+            return result;
+        }
     }
 }

@@ -781,39 +781,6 @@ namespace OPUS.UI.Dental
 			}
 		}
 
-        // from frmTVR2008List.5.cs: CS1061 'DentalWebService' does not contain a definition for 'TandenGetMessage_V5'
-        private void ChangeTvrStatusGetMessage(ref FKResponseResultType response, OpusGlobal opusGlobal, int businessID, string clinicID, string orgNo, Guid gid)
-        {
-            if (opusGlobal.App.FKServiceVersion == FKServiceVersion.Version4_5_116)
-            {
-                response = opusGlobal.DentalWebService.TandenGetMessage_V2(businessID, orgNo, clinicID, gid, false);
-            }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.Version4_6)
-            {
-                response = opusGlobal.DentalWebService.TandenGetMessage_V3(businessID, orgNo, clinicID, gid, false);
-            }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.Version4_7)
-            {
-                response = opusGlobal.DentalWebService.TandenGetMessage_V4(businessID, orgNo, clinicID, gid, false);
-            }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.Version4_8)
-            {
-                response = opusGlobal.DentalWebService.TandenGetMessage_V5(businessID, orgNo, clinicID, gid, false);
-            }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.Version4_9)
-            {
-                response = opusGlobal.DentalWebService.TandenGetMessage_V6(businessID, orgNo, clinicID, gid, false);
-            }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.Version5_0)
-            {
-                response = opusGlobal.DentalWebService.TandenGetMessage_V7(businessID, orgNo, clinicID, gid, false);
-            }
-            else if (opusGlobal.App.FKServiceVersion == FKServiceVersion.Version6_0)
-            {
-                response = opusGlobal.DentalWebService.TandenGetMessage_V8(businessID, orgNo, clinicID, gid, false);
-            }
-        }
-
         // from frmTVR2008List.5.cs: CS1061 'frmTVR2008List' does not contain a definition for 'submitClaim' (waits here)
 		private void cmdSubmitYesterday_Click(object sender, System.EventArgs e)
 		{
