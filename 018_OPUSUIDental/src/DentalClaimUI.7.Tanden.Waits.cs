@@ -189,16 +189,6 @@ namespace OPUS.UI.Dental
             return OpusGlobal.Instance().DentalWebService.TandenGetSubmitClaimResponse(businessID);
         }
 
-        public int TandenGetMessage_V3(string organizationNo, string clinicID, int businessID, Guid requestID)
-        {
-            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V3(businessID, organizationNo, clinicID, requestID);
-        }
-
-        public int TandenGetMessage_V3(string organizationNo, string clinicID, int businessID)
-        {
-            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V3(businessID, organizationNo, clinicID);
-        }
-
         public Guid TandenTestConnectivity_V3(string organizationNo)
         {
             // Connectivity is only tested when a License actor is selected, otherwise Guid.Empty

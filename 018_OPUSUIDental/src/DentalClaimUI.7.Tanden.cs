@@ -383,5 +383,15 @@ namespace OPUS.UI.Dental
             };
             return null;
         }
+
+        public int TandenGetMessage_V3(string organizationNo, string clinicID, int businessID, Guid requestID)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V3(businessID, organizationNo, clinicID, requestID);
+        }
+
+        public int TandenGetMessage_V3(string organizationNo, string clinicID, int businessID)
+        {
+            return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V3(businessID, organizationNo, clinicID);
+        }
     }
 }

@@ -17,25 +17,6 @@ namespace OPUS.Server.Facade
 			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID, requestID);
 		}		
 
-		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, Guid requestID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID, requestID);
-		}
-
-		/// <summary>
-		/// The three TandenGetMessage_V3 overloads differ by requestID and saveToDB; the two
-		/// overloads returning int and the one returning FKResponseResultType map to different data
-		/// layer results.
-		/// </summary>
-		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID);
-		}
-
 		public Guid TandenTestConnectivity_V3(string strUserSSN, int businessID, string organizationNo)
 		{
 			TandenFacade tandenFacade = new TandenFacade();

@@ -377,5 +377,24 @@ namespace OPUS.Server.Facade
 			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID);
 		}
 
+
+		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID, Guid requestID)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = this.LoginInfo;
+			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID, requestID);
+		}
+
+		/// <summary>
+		/// The three TandenGetMessage_V3 overloads differ by requestID and saveToDB; the two
+		/// overloads returning int and the one returning FKResponseResultType map to different data
+		/// layer results.
+		/// </summary>
+		public int TandenGetMessage_V3(string strUserSSN, int businessID, string organizationNumber, string clinicID)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = this.LoginInfo;
+			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID);
+		}
     }
 }

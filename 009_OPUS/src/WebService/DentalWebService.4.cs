@@ -610,5 +610,25 @@ namespace OPUS.WebService
 
 
 
+
+        /// <summary>
+        /// Overloads of TandenGetMessage_V3: without a requestID, with one, and with saveToDB. The
+        /// last one returns a result type instead of an int.
+        /// </summary>
+        public int TandenGetMessage_V3(int businessID, string organizationNo, string clinicID)
+        {
+            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return dental.TandenGetMessage_V3(personalIdentityNumber, businessID, organizationNo, clinicID);
+        }
+
+        public int TandenGetMessage_V3(int businessID, string organizationNo, string clinicID, System.Guid requestID)
+        {
+            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return dental.TandenGetMessage_V3(personalIdentityNumber, businessID, organizationNo, clinicID, requestID);
+        }
     }
 }

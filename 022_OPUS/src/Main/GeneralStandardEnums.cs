@@ -112,7 +112,14 @@ namespace OPUS.Main
         PaymentSpecification = Payment,
         ReverseClaimOrTransferClaim = ReverseClaim2,
         SendAttachment = SendAttachmentResponse,
-        PreAssessmentSTBP = PreAssessmentSTB
+        PreAssessmentSTBP = PreAssessmentSTB,
+        // The same kinds under the names 022's TandenGetMessage_V3 (TandenFacade.29.GetMessage.cs) stores them with
+        PreAssessmentClaim = PreAssessment,
+        SubscriptionCareNotificationResponse = Subscription,
+        ErrorResponse = Error,
+        ReversalClaim = ReverseClaim,
+        ReversalClaim2 = ReverseClaim2,
+        PreAssessmentStb = PreAssessmentSTB
     }
 
     public enum FKResponseResultType
