@@ -103,7 +103,23 @@ namespace OPUS.Main
         ReverseClaim = 7,
         SendAttachmentResponse = 8,
         PreAssessmentSTB = 9,
-        ReverseClaim2 = 10
+        ReverseClaim2 = 10,
+        // The names 022's TandenGetMessage_V5 (Rallavik TandenFacade_V4.Waits.cs) stores the answer kinds under; the
+        // readers (GetSubmitClaimResponse_V4, GetAttachmentResponse_V4 ...) read the same answers under these
+        SubmitClaim = Claim,
+        PreAssesmentClaim = PreAssessment,
+        SubscriptionDentalCare = Subscription,
+        PaymentSpecification = Payment,
+        ReverseClaimOrTransferClaim = ReverseClaim2,
+        SendAttachment = SendAttachmentResponse,
+        PreAssessmentSTBP = PreAssessmentSTB,
+        // The same kinds under the names 022's TandenGetMessage_V3 (TandenFacade.29.GetMessage.cs) stores them with
+        PreAssessmentClaim = PreAssessment,
+        SubscriptionCareNotificationResponse = Subscription,
+        ErrorResponse = Error,
+        ReversalClaim = ReverseClaim,
+        ReversalClaim2 = ReverseClaim2,
+        PreAssessmentStb = PreAssessmentSTB
     }
 
     public enum FKResponseResultType
@@ -150,7 +166,18 @@ namespace OPUS.Main
         NB = NotOk,
         NF = FKInternalError,
         ERROR_ = TechnicalError,
-        MANUALHANDLE = ManualHandling
+        MANUALHANDLE = ManualHandling,
+        // The names 022's ProcessClaimResponses_V4 (Tanden.ProcessClaims.V2.cs) gives the FK claim statuses; its
+        // siblings _V2/_V3/_V6/_V7 store the same statuses as numbers: A/1 -> 1, M -> 4, P -> 5, S -> 6
+        Ok = OK,
+        Makulated = ManualHandling,
+        Published = PartiallyApproved,
+        NoStatusFound = PartOfSubscription,
+        // The names 022's GetFKResponseResultType_V8 (TandenFacade.8.Waits.cs) gives the statuses "3", "S" and "L",
+        // with the numbers its siblings _V6/_V7 store for them
+        PartOk = 3,
+        PreAssessmentDenied = PartOfSubscription,
+        PreAssessmentOk = StatusLDeclinedDueToLateSubmission
     }
 
     public enum FKRfrStatus
