@@ -2,7 +2,7 @@
 // Moved unchanged from UIScheduler.6.cs; each member with its first error:
 //   internal bool DeleteBooking(System.Windows.Forms.Form parentForm, Booking booking, DataSet  --  CS0117: 'BookingDataSelection' does not contain a definition for 'TREATMENT'
 //   internal bool DeleteWorkingHour(System.Windows.Forms.Form parentForm, TimeSlots workingHou  --  CS0117: 'WorkPeriodDataSelection' does not contain a definition for 'WORKPERIOD'
-//   internal bool SaveBooking(System.Windows.Forms.Form parentForm, ArrayList arrBookings, Arr  --  CS0103: The name 'SetEmptyBookingPeriodsToDentist' does not exist in the current context
+//   internal bool SaveBooking(System.Windows.Forms.Form parentForm, ArrayList arrBookings, Arr  --  CS1061: 'UIScheduler' does not contain a definition for 'AddRowsToAutoInvoiceAndDoInvoice' (it waits in UIScheduler.7.Waiting.cs for 007 modFaktura.IsOcrEnabled/CreateOCR; SetEmptyBookingPeriodsToDentist, ValidateBookings and ConvertBookingToDataSet build now)
 using System;
 using System.Collections.Generic;
 using System.Linq;

@@ -301,6 +301,9 @@ namespace OPUS.Main
         // 055's frmBooking shows pride providers and resource-type rules in these minor types; they stand nowhere: new bits.
         Scheduler = 8388608,
         Planner = 16777216,
+        // 055's CreateBooking gives a resource booking (resource type 2 and up) no responsible employee in the home-care
+        // (Hjemmesykepleien) type, the rule frmBooking keeps for Planner: the same type.
+        HomeCare = Planner,
         Opus = 33554432
     }
 

@@ -17,6 +17,10 @@ namespace OPUS.Main
 		Medium = Middle,
 		Emergency = 5,
 		// 055's frmBooking starts a treatment's price rate unset before it is read: new (0 is unused).
-		none = 0
+		none = 0,
+		// 055's ConvertBookingToDataSet stores a price rate of Zero as null, as no rate (none), and writes Europe as
+		// the record's letter E (Emergency above): aliases.
+		Zero = none,
+		Europe = Emergency
 	};
 }
