@@ -363,33 +363,6 @@ namespace OPUS.Main
             this.OpenArchiveList(false, false);
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'CreateBooking' and no accessible extension method 'CreateBooking' accepting a first argument of type 'frmOPUS' could be found
-        private object OpusGlobal_CreateBooking(object sender, OpusCreateBookingEventArgs e)
-        {
-            try
-            {
-                return this.CreateBooking(
-                    e.ParentForm,
-                    e.Patient,
-                    e.RecallGUID,
-                    e.BookingDate,
-                    e.BookingCategoryGUID,
-                    e.Hour,
-                    e.Minute,
-                    e.Duration,
-                    e.Description,
-                    (Resource)e.Resource,
-                    e.PersonalBooking,
-                    e.DrBookingModel
-                    );
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                return null;
-            }        
-        }
-
         // waits for: 'MajorApplicationType' does not contain a definition for 'PasPodc'
         private void SetCustomerStatus()
         {

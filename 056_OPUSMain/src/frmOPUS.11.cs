@@ -598,6 +598,32 @@ namespace OPUS.Main
             this.OpenEmployeeArchive();
         }
 
+        private object OpusGlobal_CreateBooking(object sender, OpusCreateBookingEventArgs e)
+        {
+            try
+            {
+                return this.CreateBooking(
+                    e.ParentForm,
+                    e.Patient,
+                    e.RecallGUID,
+                    e.BookingDate,
+                    e.BookingCategoryGUID,
+                    e.Hour,
+                    e.Minute,
+                    e.Duration,
+                    e.Description,
+                    (Resource)e.Resource,
+                    e.PersonalBooking,
+                    e.DrBookingModel
+                    );
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                return null;
+            }        
+        }
+
         /// <summary>
         /// Opens booking form
         /// </summary>

@@ -58,6 +58,7 @@ namespace OPUS.Main
             _objGlobal.DelOpenSePaymentSpecificationByID = OpusGlobal_OpenSEPaymentSpecification;
             _objGlobal.DelOpenSePaymentSpecificationByGUID = OpusGlobal_OpenSEPaymentSpecificationByGUID;
             _objGlobal.DelOpenBookRecall = OpusGlobal_OpenBookRecall;
+            _objGlobal.DelCreateBooking = OpusGlobal_CreateBooking;
             _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
