@@ -241,4 +241,80 @@ Partial Friend Class Kostnadsoverslag
         cmdGetTexts.Text = LoadResString(5811)
 		
 	End Sub
+
+	''' <summary>
+	''' Each recipient option needs an entry in its list; the check exits before the performance log
+	''' starts and before the wait cursor is set, so nothing is left open.
+	''' </summary>
+	Private Sub OKPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKPB.Click
+		
+		Try
+			
+			If TrKontOpt.Checked = True Then
+				If TrKontorCbo.SelectedIndex = -1 Then
+					UserMessage.ShowInformation(Me, LoadResString(3886))
+					Exit Sub
+				End If
+			End If
+			If SosKontOpt.Checked = True Then
+				If SosKontorCbo.SelectedIndex = -1 Then
+					UserMessage.ShowInformation(Me, LoadResString(3887))
+					Exit Sub
+				End If
+			End If
+			If FSelskapOpt.Checked = True Then
+				If FSelskapCbo.SelectedIndex = -1 Then
+					UserMessage.ShowInformation(Me, LoadResString(3894))
+					Exit Sub
+				End If
+			End If
+			
+			PerformanceLogger.Instance.FeatureStarted("Print cost estimate", "OKPB_Click")
+			
+			Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+			
+			' The first print saves the recipient name plus a currency string; later prints save
+			' an empty recipient. For the patient a fixed resource text is used instead of the
+			' name label.
+			If SeKostOverslag = False Then
+				Dim SendTo As String
+				If PasOpt.Checked = True Then
+					SendTo = LoadResString(3890) & ", " & GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " "
+				Else
+					SendTo = lNavn.Text & ", " & GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " "
+				End If
+				SaveData(SendTo, CostEstimateID, RecordID)
+			Else
+				SaveData("", CostEstimateID, RecordID)
+			End If
+			
+			' Clears the running total before PrintGrid so a value from an earlier run does not
+			' carry into this print.
+			Tot = 0
+			
+			PrintGrid()
+			
+			' The audit event follows the flag as it was before this print: a first print logs
+			' PrintPaymentPlan, a repeat logs PrintPaymentPlanCopy.
+			If SeKostOverslag Then
+				Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, CostEstimateID, 0, clsAudit.AuditType.PrintOut, clsAudit.AuditEvent.PrintPaymentPlanCopy, clsAudit.AuditSeverity.Low, "Print PaymentPlanCopy PatientID " & CStr(GLBPID), False)
+			Else
+				Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, CostEstimateID, 0, clsAudit.AuditType.PrintOut, clsAudit.AuditEvent.PrintPaymentPlan, clsAudit.AuditSeverity.Low, "Print PaymentPlan PatientID " & CStr(GLBPID), False)
+			End If
+			
+			' From here on, a print in this form instance is saved without a recipient and audited
+			' as a copy.
+			SeKostOverslag = True
+			
+			Cursor.Current = System.Windows.Forms.Cursors.Default
+			
+			PerformanceLogger.Instance.FeatureEnded("OKPB_Click")
+			
+			Me.Close()
+			
+		Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "Kostnadsoverslag: OKPB_Click")
+        End Try
+	End Sub
+
 End Class

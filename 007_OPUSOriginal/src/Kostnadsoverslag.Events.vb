@@ -2,7 +2,7 @@
 ' form's code. Edit opens a saved estimate for change (SetEditMode, which the load calls with False for a saved one).
 ' The estimate stores one ATB (CostEstimate.ATB, read back as one number), so checking one ATB box clears the other.
 ' Validera mot FK: no validation of an estimate stands; it opens the TVR 2008 list, as the journal's cmdTVR2008List does.
-' cmdGetTexts waits in Kostnadsoverslag.Events.Waiting.vb with the reload it calls.
+' Hent tekster fetches the estimate's texts (notes, header, print text) and rows again, as the form's reload does.
 Partial Friend Class Kostnadsoverslag
 
     Private Sub cmdEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEdit.Click
@@ -19,6 +19,10 @@ Partial Friend Class Kostnadsoverslag
 
     Private Sub cmdTVR2008_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTVR2008.Click
         OPUS.Global.OpusGlobal.Instance().OpenSeTVR2008List(eventSender, New OPUS.Global.OpenTVR008ListEventArgs(False, "", False))
+    End Sub
+
+    Private Sub cmdGetTexts_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGetTexts.Click
+        Kostnadsoverslag_Reload()
     End Sub
 
 End Class

@@ -50,7 +50,7 @@ namespace C1.Win.C1TrueDBGrid
         public GradientModeEnum GradientMode { get; set; }
         public Image BackgroundImage { get; set; }
         public Image ForegroundImage { get; set; }
-        public Padding Padding { get; set; }
+        public Padding Padding; // a field, so that a caller sets its sides in place (Style.Padding.Left = 3)
         public Style Parent { get; set; }
         public GridBorders Borders { get; } = new GridBorders();
         public void Reset() { HorizontalAlignment = AlignHorzEnum.General; VerticalAlignment = AlignVertEnum.Top; BackColor = ForeColor = Color.Empty; font = null; WrapText = false; }
