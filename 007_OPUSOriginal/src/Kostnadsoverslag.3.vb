@@ -257,10 +257,10 @@ Partial Friend Class Kostnadsoverslag
 
     Private Sub IniGrid()
         Dim i As Integer
-        ' Columns 0–13 are always appended. OpusLang 0 gets four more, up to 17, and only its
+        ' Columns 0–13 are always appended. Norway (its VAT columns, as SetColumnMappings places them) gets four more, up to 17, and only its
         ' branch below touches the _colVat* indices.
         Dim iMax As Integer = 13
-        If OpusLang = 0 Then iMax = 17
+        If OpusLang = UpgradeSupport.LANG.NORWAY Then iMax = 17
         For i = 0 To iMax
             arrGrid.AppendColumn()
         Next
@@ -315,7 +315,7 @@ Partial Friend Class Kostnadsoverslag
                     .Item(colPatPayAmount).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
                     .Item(colPatPayAmount).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Near
 
-                ElseIf OpusLang = 0 Then
+                ElseIf OpusLang = UpgradeSupport.LANG.NORWAY Then
                     ' Column 8 is shown only for OpusLang 1 and 2. Elsewhere its width is set to 0
                     ' so that PrintGrid's width sum does not count it.
                     .Item(8).Width = 0
