@@ -2,7 +2,7 @@
 ' code. OK writes the amount back into the journal row in the field ShowAmount read it from (AHon for Swedish rows with
 ' distribution A/B or a subscription row P with AID, Hon otherwise; SetAmount) and closes. A price list chosen fetches
 ' its price levels (FillPrices) and shows the amount of the chosen level (ShowAmount). A changed price is checked as
-' leaving the field checks it (UpdateSio10T). The insurance-list handler waits in frmEndreJrBel.Events.Waiting.vb.
+' leaving the field checks it (UpdateSio10T). A new insurance list fetches its reference price list, as the load does.
 Partial Friend Class frmEndreJrBel
 
     Private Sub OKPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKPB.Click
@@ -33,6 +33,15 @@ Partial Friend Class frmEndreJrBel
 
     Private Sub txtPrice_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.TextChanged
         UpdateSio10T()
+    End Sub
+
+    Private Sub cboInsurancelist_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboInsurancelist.SelectedIndexChanged
+        If bLoaded Then
+            SetInsuranceSystem()
+            dsReferencePriceList = OPUS.Global.OpusGlobal.Instance.DentalWebService.GetReferencePriceList(cboInsurancelist.SelectedValue)
+            useSpecializedRefPrice = rowHasSpecRefPrice()
+            SetTVR2008()
+        End If
     End Sub
 
 End Class

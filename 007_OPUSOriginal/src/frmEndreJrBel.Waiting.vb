@@ -1,8 +1,7 @@
-' Members of frmEndreJrBel moved unchanged out of its pieces (s4-forms2). They wait for the reference-price members they call
-' (GetCurrentInsuranceList, SetReferencePriceData, LoadReferencepriseList*, SetTVR2008, SetSeTvr2008Controls, SetInsuranceSystem),
-' which stand only in frmJrLinje's pieces, on its own fields (_selectedRow, dgvTreatments): no module holds them for both forms;
-' LoadcboAlternateTreatment stands nowhere; also Permission.CanChangePrice, SettingType.WorkStation, SeDentalCareContract(Diagnosis),
-' Rallavik.BusinessLogic.Helpers.SioValidatorHelper, DentalWebService.GetSeFKPatientByActorID and PatientHandler.FkPatientData.
+' Members of frmEndreJrBel moved unchanged out of its pieces (s4-forms2). They wait for Permission.CanChangePrice (the load's
+' PrepareForPermissions), Rallavik.BusinessLogic.Helpers.SioValidatorHelper (the load), SeDentalCareContract(Diagnosis),
+' DentalWebService.GetSeFKPatientByActorID and PatientHandler.FkPatientData (cboDiagnose's handler). The reference-price members
+' they call are this form's own now (frmEndreJrBel.Written.vb).
 Imports System.Text
 Imports OPUS.Data
 Imports OPUS.Data.Dental
@@ -14,79 +13,6 @@ Imports Rallavik.BusinessLogic
 Imports OPUS.BusinessLogic.Helpers
 
 Partial Class frmEndreJrBel
-    ''' <summary>
-    ''' Fills the alternate treatment combo for the chosen treatment and diagnosis, keeping
-    ''' selectedValue when it is in the list.
-    ''' </summary>
-    Private Sub LoadReferencepriseListAlternateTreatment(ByVal selectedValue As String)
-        Me.cboAlternateTreatment.DataSource = Nothing
-        Me.cboAlternateTreatment.Enabled = False
-        lblAlternateTreatment.Enabled = False
-        Dim dtReferencePriceList As DataTable
-        Dim drReferenceprice As DataRow
-
-        ' The combo is already cleared and disabled, so leaving here without a treatment and a
-        ' diagnosis leaves it empty.
-        If Me.cboTreatment.SelectedValue Is Nothing Or Me.cboDiagnose.SelectedValue Is Nothing Or Me.cboTreatment.SelectedValue = "0" Or Me.cboDiagnose.SelectedValue = "0" Then Exit Sub
-
-        Dim whereFilter As String = "TreatmentCode = '" & Me.cboTreatment.SelectedValue & "' AND DiagnosisCode = '" & Me.cboDiagnose.SelectedValue & "'"
-        dtReferencePriceList = DBFunctions.SelectDistinct("SeReferencePriceList", dsReferencePriceList.Tables("SeReferencePriceList"), "TreatmentCode", whereFilter)
-        Dim alternateTreatment As String = dtReferencePriceList.Rows(0)("AlternateTreatment").ToString
-        If alternateTreatment = "" Then
-            Exit Sub
-        End If
-        Me.cboAlternateTreatment.Enabled = True
-        lblAlternateTreatment.Enabled = True
-        dtReferencePriceList = dsReferencePriceList.Tables("Insurance").Clone
-        For Each rwITem As DataRow In dsReferencePriceList.Tables("Insurance").Rows
-            ' AlternateTreatment holds the allowed codes as one string; an insurance row is kept
-            ' when its code occurs anywhere in that string.
-            If alternateTreatment.Contains(rwITem("TreatmentCode").ToString) Then
-
-                dtReferencePriceList.ImportRow(rwITem)
-            End If
-        Next
-        ' Row with code 0 lets the user pick no alternate treatment; 0 is the empty value, as in
-        ' the checks above.
-        drReferenceprice = dtReferencePriceList.NewRow
-        drReferenceprice("TreatmentCode") = 0
-        drReferenceprice("TreatmentName") = OPUS.UI.General.Properties.Resources.ResText_None
-        drReferenceprice("DisplayedTreatmentCodeTreatmentName") = OPUS.UI.General.Properties.Resources.ResText_None
-        dtReferencePriceList.Rows.Add(drReferenceprice) 'Lägg till raden med ''Ingen''
-
-        ' The flag stays raised while the list is bound and selected, so the SelectedValueChanged
-        ' handlers skip their work; SetSeTvr2008Controls then runs once for the final state.
-        loadingSeTVR2008PriceList = True
-        dtReferencePriceList.DefaultView.Sort = "TreatmentCode"
-        Me.cboAlternateTreatment.DataSource = dtReferencePriceList
-        Me.cboAlternateTreatment.ValueMember = "TreatmentCode"
-        Me.cboAlternateTreatment.DisplayMember = "DisplayedTreatmentCodeTreatmentName"
-        Me.cboAlternateTreatment.SelectedValue = selectedValue
-        loadingSeTVR2008PriceList = False
-        SetSeTvr2008Controls()
-    End Sub
-
-    Private Sub cboTreatment_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTreatment.SelectedValueChanged
-        ' Skipped while a list is being rebuilt, to avoid reloading from a half-bound combo.
-        If loadingSeTVR2008PriceList Then
-            Exit Sub
-        End If
-        Dim diagnosis As String = ""
-        Dim alternateTreatment As String = ""
-        If Not Me.cboDiagnose.SelectedValue Is Nothing Then
-            diagnosis = Me.cboDiagnose.SelectedValue
-        End If
-        If Not Me.cboAlternateTreatment.SelectedValue Is Nothing Then
-            alternateTreatment = Me.cboAlternateTreatment.SelectedValue
-        End If
-        ' Reloads the dependent lists, keeping their current selections.
-        LoadReferencepriseListDiagnosis(diagnosis)
-        LoadcboAlternateTreatment(alternateTreatment)
-
-        FKCheckPatient()
-        UpdateSio10T()
-    End Sub
-
     ''' <summary>
     ''' Reloads the lists, then sets the cost sharing from the patient's dental care contract.
     ''' </summary>
@@ -181,21 +107,6 @@ Partial Class frmEndreJrBel
 
             End If
         End If
-    End Sub
-
-    Private Sub cboAlternateTreatment_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboAlternateTreatment.SelectedValueChanged
-        If loadingSeTVR2008PriceList Then
-            Exit Sub
-        End If
-        SetReferencePriceData()
-    End Sub
-
-    Private Sub cbUseHighRefPrice_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbUseHighRefPrice.CheckedChanged
-        ' Ignored until the form has finished loading.
-        If Not bLoaded Then
-            Exit Sub
-        End If
-        SetReferencePriceData()
     End Sub
 
     Private Sub PrepareForPermissions()
@@ -366,43 +277,5 @@ Partial Class frmEndreJrBel
 		' Set last so that code reading bLoaded can tell the form is still loading.
 		bLoaded = True
 	End Sub
-
-	''' <summary>
-	''' Returns False when the provider has no actor or any step fails; otherwise returns setting
-	''' 9000/21 for that actor.
-	''' </summary>
-	Private Function rowHasSpecRefPrice() As Boolean
-		
-		'-----------------------------------------------------------------------------------------------
-		' Is specialized referenceprice allowed for this row
-		' Procedure : rowHasSpecRefPrice
-		' DateTime  : 2011-11-02
-		'------------------------------------------------------------------------------------------------
-		
-		Try
-			Dim BID As Integer ' The specific provider ID, EmployeeLicenseID
-			BID = objJr.rs("BID").Value
-			
-			Dim selectedActorID As Integer = 0
-			
-			Dim RS As ADODB.Recordset
-			RS = New ADODB.Recordset
-			RS.Open("Select ActorID from EmployeeActor Where EmployeeLicenseID = " & BID, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-			If Not RS.EOF Then
-				selectedActorID = DataKonv.IkkeNullTall(RS("ActorID").Value)
-			End If
-			RS.Close()
-			
-			RS = Nothing
-			
-			' Zero means no EmployeeActor row or a null ActorID.
-			If selectedActorID = 0 Then Return False
-			
-			Return CBool((New OPUS.Global.OpusSetting(False)).GetSetting(9000, 21, selectedActorID, OPUS.Main.SettingType.WorkStation))
-		Catch ex As Exception
-			Return False
-		End Try
-		
-	End Function
 
 End Class

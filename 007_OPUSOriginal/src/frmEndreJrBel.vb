@@ -88,4 +88,42 @@ Partial Friend Class frmEndreJrBel
 		End If
 	End Sub
 	
+	''' <summary>
+	''' Returns False when the provider has no actor or any step fails; otherwise returns setting
+	''' 9000/21 for that actor.
+	''' </summary>
+	Private Function rowHasSpecRefPrice() As Boolean
+		
+		'-----------------------------------------------------------------------------------------------
+		' Is specialized referenceprice allowed for this row
+		' Procedure : rowHasSpecRefPrice
+		' DateTime  : 2011-11-02
+		'------------------------------------------------------------------------------------------------
+		
+		Try
+			Dim BID As Integer ' The specific provider ID, EmployeeLicenseID
+			BID = objJr.rs("BID").Value
+			
+			Dim selectedActorID As Integer = 0
+			
+			Dim RS As ADODB.Recordset
+			RS = New ADODB.Recordset
+			RS.Open("Select ActorID from EmployeeActor Where EmployeeLicenseID = " & BID, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+			If Not RS.EOF Then
+				selectedActorID = DataKonv.IkkeNullTall(RS("ActorID").Value)
+			End If
+			RS.Close()
+			
+			RS = Nothing
+			
+			' Zero means no EmployeeActor row or a null ActorID.
+			If selectedActorID = 0 Then Return False
+			
+			Return CBool((New OPUS.Global.OpusSetting(False)).GetSetting(9000, 21, selectedActorID, OPUS.Main.SettingType.WorkStation))
+		Catch ex As Exception
+			Return False
+		End Try
+		
+	End Function
+
 End Class

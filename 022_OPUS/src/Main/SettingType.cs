@@ -14,6 +14,9 @@ namespace OPUS.Main
         User = 5,
         GroupEconomic = 10,
         Employee = 11,
+        // 007's frmEndreJrBel reads setting 9000/21 (OtherSettings.UseSpecializedReferencePrice, ticked per employee in 032's
+        // frmEmployee) for the journal row's provider, the employee's actor, under this name.
+        WorkStation = Employee,
         Team = 12,
         Business = 13,
         // 007's UpgradeSupport reads a clinic setting: the clinic is the business.
