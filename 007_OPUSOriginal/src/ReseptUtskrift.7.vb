@@ -541,4 +541,27 @@ Partial Friend Class Reseptutskrift
 
 #End Region
 
+    Private Sub cmdEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdEdit.Click
+        ' Editerer resept(er)
+        Dim lngReceiptID As Integer
+        Dim objEdit As Resept2
+
+        ' The ID is read once here, and every step after the dialog uses this saved ID rather than
+        ' the list's current selection.
+        If lstReceipt.SelectedIndex <> -1 Then
+            lngReceiptID = CType(lstReceipt.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem).ItemData
+            ' Items with ItemData 0 or less are not opened for editing.
+            If lngReceiptID > 0 Then
+                objEdit = New Resept2
+                objEdit.ID = lngReceiptID
+                If objEdit.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    HentData()
+                    NOSetInactiveItem(lngReceiptID)
+                    NOSetDBItem(lngReceiptID)
+                    NORefreshLstRecSel(lngReceiptID)
+                End If
+            End If
+        End If
+    End Sub
+
 End Class

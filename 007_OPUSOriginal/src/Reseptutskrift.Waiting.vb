@@ -1,33 +1,10 @@
-' Left out: members moved unchanged out of Reseptutskrift.*.vb and ReseptUtskrift.7.vb; they wait for the printing in RALLAVIK/Original/Reseptutskrift.vb (LagResept, LagMiniResept, left out: rpt* reports, issue 15) and for what stands nowhere (ClearItems, LoadFrameMedicament, NOSetItem, NOSetDBItem, NOSetInactiveItem, IsMedChosen, the frmPriority window).
+' Left out: members moved unchanged out of Reseptutskrift.*.vb and ReseptUtskrift.7.vb; they wait for the printing in RALLAVIK/Original/Reseptutskrift.vb (LagResept, LagMiniResept, left out: rpt* reports, issue 15) and for what stands nowhere (ClearItems, LoadFrameMedicament, IsMedChosen, the frmPriority window).
 Imports Opus.DataAdapter
 Imports OPUS.UI
 Imports OPUS.UI.General
 Imports OPUS.Main
 
 Partial Class PrescrItem
-    Private Sub cmdEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdEdit.Click
-        ' Editerer resept(er)
-        Dim lngReceiptID As Integer
-        Dim objEdit As Resept2
-
-        ' The ID is read once here, and every step after the dialog uses this saved ID rather than
-        ' the list's current selection.
-        If lstReceipt.SelectedIndex <> -1 Then
-            lngReceiptID = CType(lstReceipt.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem).ItemData
-            ' Items with ItemData 0 or less are not opened for editing.
-            If lngReceiptID > 0 Then
-                objEdit = New Resept2
-                objEdit.ID = lngReceiptID
-                If objEdit.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                    HentData()
-                    NOSetInactiveItem(lngReceiptID)
-                    NOSetDBItem(lngReceiptID)
-                    NORefreshLstRecSel(lngReceiptID)
-                End If
-            End If
-        End If
-    End Sub
-
 	Private Sub Initialize()
 
 		ACCESS.UpdatePrescription()
@@ -166,16 +143,6 @@ Partial Class PrescrItem
 			VisErr(Me, ex, "Reseptutskrift.cmdNew_Click")
 		End Try
 	End Sub
-
-    Private Sub txtArrayDefault_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtArrayDefault.Leave
-        ' With no entry selected there is nothing to write back. Otherwise the ItemData of the
-        ' selected entry is passed on.
-        If lstReceiptSelected.SelectedIndex <> -1 Then
-            Dim selectedItem As Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem = lstReceiptSelected.SelectedItem
-            NOSetItem(selectedItem.ItemData)
-        End If
-
-    End Sub
 
     Private Sub Print()
 

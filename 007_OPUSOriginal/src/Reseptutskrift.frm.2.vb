@@ -347,4 +347,14 @@ Partial Friend Class Reseptutskrift
         End Try
     End Sub
 
+    Private Sub txtArrayDefault_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtArrayDefault.Leave
+        ' With no entry selected there is nothing to write back. Otherwise the ItemData of the
+        ' selected entry is passed on.
+        If lstReceiptSelected.SelectedIndex <> -1 Then
+            Dim selectedItem As Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem = lstReceiptSelected.SelectedItem
+            NOSetItem(selectedItem.ItemData)
+        End If
+
+    End Sub
+
 End Class
