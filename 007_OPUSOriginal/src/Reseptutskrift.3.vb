@@ -441,4 +441,234 @@ Partial Friend Class Reseptutskrift
 
 
 
+	Private Sub Reseptutskrift_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+
+		' The array is reset to a single element before any checks run.
+		ReDim NOResept(0)
+
+		Try
+
+			lstReceipt.CheckOnClick = True
+			' The form needs an active customer. Without one it hides, warns and closes.
+			If GLBPID > 0 Then
+
+				SetModified(False)
+				' AddMonths clamps to the end of the month. A 31st followed six months later by a
+				' 30-day month gives the 30th.
+				dtmValidDate.Value = System.DateTime.Today.AddMonths(6)
+				LoadSettings()
+
+				Dim glob As OpusGlobal = OpusGlobal.Instance()
+				Dim activeEmployeeConnectedToActiveCustomer As Boolean = OPUSPermission.IsActiveEmployeeConnectedToActiveCustomer()
+				Dim showFormAndFields As Boolean = False
+				Dim employeeHasAccess As Boolean = OpusGlobal.Instance().Permission.HasAccess(Entity.Setting, Permission.Print)
+				Dim ownerHasAccess As Boolean = OpusGlobal.Instance().Permission.HasAccess(Entity.Setting, Permission.Owner)
+
+				' When the employee is connected to the customer, either the print right or the
+				' owner right opens the form. Otherwise only the owner right does.
+				If activeEmployeeConnectedToActiveCustomer Then
+					' Employee is active and connected to the active customer. Normal access for employee.
+					showFormAndFields = If(employeeHasAccess, True, ownerHasAccess)
+				Else
+					' Employee is either inactive or the employee is not connected to active customer
+					' or the permission is owner in which case company is a member of a group.
+					'
+					' Company owner can see a group members data but he can't change or add data.
+					' However, the employee has no access at all
+					showFormAndFields = ownerHasAccess
+					' An employee who has the print right but is not connected to the customer
+					' gets a message that names this case.
+					If showFormAndFields = False AndAlso employeeHasAccess Then
+						_resNotConnectedToActiveEmployee = LoadResString("strNotConnectedToActiveEmployeeOnlyOwnAccess")
+					End If
+				End If
+
+				' SetModified(False) runs again after loading so Save starts disabled whatever the
+				' load steps changed. SetFocus comes last because it does nothing while the form
+				' is hidden.
+				If showFormAndFields Then
+					Initialize()
+					HentData()
+					SetModified(False)
+					SetFocus()
+				Else
+					' The form is hidden and shrunk to nothing before the warning so no empty
+					' window shows behind it. Because Visible is False, FormClosing skips the
+					' unsaved-changes prompt when Close runs.
+					Visible = False
+					FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+					Location = New Point(0, 0)
+					Width = 0
+					Height = 0
+					Dim employeeName As String = glob.ActiveEmployee.DisplayedFirstNameLastName
+					Dim message As String = String.Format(_resNotConnectedToActiveEmployee, employeeName, vbNewLine)
+					UserMessage.ShowWarning(Me, message)
+					Close()
+				End If
+
+			Else
+				Visible = False
+				FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+				Location = New Point(0, 0)
+				Width = 0
+				Height = 0
+				Dim message As String = LoadResString(404)
+				UserMessage.ShowWarning(Me, message)
+				Close()
+			End If
+
+		Catch ex As Exception
+			VisErr(Me, ex, "Reseptutskrift_Load")
+			Close()
+		End Try
+
+	End Sub
+
+	Private Sub Initialize()
+
+		ACCESS.UpdatePrescription()
+
+		ClearItems(True, True)
+		_dirty = False
+		_receiptDS = New Recordset
+
+		' Fields stay disabled until a new prescription is started.
+		EnableFields(False)
+
+		' Every country panel is hidden first so that only the one chosen below is visible.
+		grpNorwayReceipts.Visible = False
+		pnlSweden.Visible = False
+		pnlSwedishSpecial.Visible = False
+		pnlDenmark.Visible = False
+		grpFinland.Visible = False
+		grpDefaultCountry.Visible = False
+		grpIceland.Visible = False
+		chkSwedish.Visible = False
+		lblMedicament.Visible = False
+		scrollMedicament.Visible = False
+		chkCompanyInfo.Visible = False
+		cmdNorwayAdd.Visible = False
+		cmdNorwayRemove.Visible = False
+
+		Select Case _opusDbCountry
+			Case OpusCountry.Norway
+				grpDefaultCountry.Visible = True
+				grpNorwayReceipts.Visible = True
+				grpDefaultCountry.BringToFront()
+				grpNorwayReceipts.BringToFront()
+
+				cmdNorwayAdd.Visible = True
+				cmdNorwayRemove.Visible = True
+
+				' In Norway these two default fields are read-only.
+				txtArrayDefault(0).ReadOnly = True
+				txtArrayDefault(6).ReadOnly = True
+			Case OpusCountry.Sweden
+				pnlSweden.Visible = True
+				lblMedicament.Visible = True
+				scrollMedicament.Visible = True
+				' In Sweden the scrollbar is shown but stays disabled.
+				scrollMedicament.Enabled = False
+				chkCompanyInfo.Visible = True
+				pnlSweden.BringToFront()
+			Case OpusCountry.Denmark
+				pnlDenmark.Visible = True
+				pnlDenmark.BringToFront()
+			Case OpusCountry.Finland
+				grpFinland.Visible = True
+				lblMedicament.Visible = False
+				scrollMedicament.Visible = False
+				chkSwedish.Visible = True
+				grpFinland.BringToFront()
+			Case OpusCountry.Iceland
+				grpIceland.Visible = True
+				grpIceland.BringToFront()
+			Case OpusCountry.Estonia
+				grpDefaultCountry.Visible = True
+				grpDefaultCountry.BringToFront()
+			Case Else
+				grpDefaultCountry.Visible = True
+				grpDefaultCountry.BringToFront()
+		End Select
+
+		LoadFrameMedicament()
+
+		' The reachable value of a WinForms scrollbar tops out at Maximum - LargeChange + 1, so
+		' this keeps Value within 1 to 2. For example, a LargeChange of 10 gives Maximum 11 and
+		' the values 1 and 2. These match the two prescriptions, _prescr1 and _prescr2.
+		If scrollMedicament.Visible Then
+			scrollMedicament.Minimum = 1
+			scrollMedicament.Maximum = 2 + scrollMedicament.LargeChange - 1
+		End If
+
+	End Sub
+
+	Private Sub cmdNew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNew.Click
+		NewNormal()
+	End Sub
+
+	Private Sub NewNormal()
+		Dim R2 As Resept2
+		Dim loadTxt As Boolean
+		Dim snartXx As Boolean
+		Try
+			' A new prescription is only started after unsaved changes are saved, undone or the
+			' user cancels.
+			If OkToLeave(True) Then
+				ClearFields()
+				EnableFields(True)
+				' Printing is enabled as soon as a new prescription is started.
+				PermissionProvider.SetState(cmdPrint, True)
+				PermissionProvider.ApplyPermissions()
+				_newReg = True
+				Select Case _opusDbCountry
+					Case OpusCountry.Norway
+						R2 = New Resept2
+						' In Norway the prescription is chosen in a dialog. Only OK adds it to the
+						' current list and reloads the data.
+						If R2.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+							AddNewPrescriptionToCurrentList(R2.ID)
+							HentData()
+						End If
+					Case OpusCountry.Sweden
+						pnlSweden.Visible = True
+						pnlSwedishSpecial.Visible = False
+						Select Case scrollMedicament.Value
+							Case 1
+								loadTxt = True
+								snartXx = False
+								ClearItems(loadTxt, snartXx)
+							Case 2
+								snartXx = False
+								loadTxt = True
+								ClearItems(snartXx, loadTxt)
+						End Select
+						txtArraySweden(0).Focus()
+					Case OpusCountry.Denmark
+						txtArrayDenmark(4).Focus()
+					Case OpusCountry.Finland
+						loadTxt = True
+						snartXx = False
+						ClearItems(loadTxt, snartXx)
+						txtArrayFinland(0).Focus()
+					Case OpusCountry.Iceland
+						SetValues()
+						_prescr1.ID = 0
+						_prescr2.ID = 0
+					Case OpusCountry.Estonia
+						_txtDefault_0.Focus()
+					Case Else
+						_txtDefault_0.Focus()
+				End Select
+				SetModified(True)
+			End If
+		Catch ex As Exception
+			VisErr(Me, ex, "Reseptutskrift.cmdNew_Click")
+		End Try
+	End Sub
+
+	Private Sub cmdNewSpec_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNewSpec.Click
+		NewSpecial()
+	End Sub
+
 End Class

@@ -92,4 +92,19 @@ Partial Friend Class Reseptutskrift
         Next
     End Sub
 
+    ''' <summary>
+    ''' Empties the first and/or the second prescription (Sweden's two medicaments: the scroll bar's values 1 and 2).
+    ''' </summary>
+    Private Sub ClearItems(ByVal first As Boolean, ByVal second As Boolean)
+        If first Then _prescr1.Reset()
+        If second Then _prescr2.Reset()
+    End Sub
+
+    ''' <summary>
+    ''' The medicament frame of the prescription the scroll bar picks: its label numbered as Translate numbers the first.
+    ''' </summary>
+    Private Sub LoadFrameMedicament()
+        lblMedicament.Text = LoadResString(7654) & " " & Math.Max(1, scrollMedicament.Value)
+    End Sub
+
 End Class

@@ -357,4 +357,172 @@ Partial Friend Class Reseptutskrift
 
     End Sub
 
+    Private Sub Delete()
+
+        Dim cbIndex As Short
+        Dim Comboitem As String
+        Dim Melding As String
+        'container for sql recordset
+        Dim sSQL As String
+
+        Try
+            'When deleting, the current special or the current line will
+            'not be saved as an extra copy or as something new if it is changed.
+
+            _newReg = False
+            _newSpecialReg = False
+
+            Select Case _opusDbCountry
+                ' Sweden and Finland delete through the combo box and the prescription slots.
+                Case OPUS.Main.OpusCountry.Sverige, OPUS.Main.OpusCountry.Finland
+                    cbIndex = cboReceipt.SelectedIndex
+
+                    If Not cbIndex = -1 Then
+                        'Save the indicated text in the combobox and check ItemData
+                        Comboitem = Microsoft.VisualBasic.Compatibility.VB6.GetItemString(cboReceipt, cbIndex)
+                        ' An ItemData of 0 marks an entry with no saved row, so there is nothing
+                        ' to delete and no question is asked.
+                        If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cboReceipt, cbIndex) <> 0 Then
+                            'There is an ID on the receipt, so remove connection and then the receipt
+                            Melding = String.Format(LoadResString(3932), Comboitem)
+
+
+                            If UI.General.UserMessage.ShowQuestion(Me, Melding) = System.Windows.Forms.DialogResult.Yes Then
+
+
+                                Select Case scrollMedicament.Value
+
+                                    Case 1
+                                        'First med:
+                                        sSQL = "DELETE FROM lnkPrescriptionList WHERE Utskrifter_ID = " & _prescr1.ID
+                                        sqlExecute(sSQL, 0, True)
+
+                                        ' The link rows are deleted before the Utskrifter row, so
+                                        ' no lnkPrescriptionList row is left pointing at a removed
+                                        ' ID.
+                                        sSQL = "DELETE FROM Utskrifter WHERE ID = " & _prescr1.ID
+                                        sqlExecute(sSQL, 0, True)
+
+                                        ' Both slots can hold the same saved prescription; the
+                                        ' other slot is cleared too so it no longer points at the
+                                        ' deleted row.
+                                        If _prescr1.ID = _prescr2.ID Then
+                                            _prescr2.ID = 0
+                                        End If
+
+                                        _prescr1.ID = 0
+
+                                    Case 2
+                                        'Second med:
+                                        sSQL = "DELETE FROM lnkPrescriptionList WHERE Utskrifter_ID = " & _prescr2.ID
+                                        sqlExecute(sSQL, 0, True)
+
+                                        sSQL = "DELETE FROM Utskrifter WHERE ID = " & _prescr2.ID
+                                        sqlExecute(sSQL, 0, True)
+
+                                        If _prescr2.ID = _prescr1.ID Then
+                                            _prescr1.ID = 0
+                                        End If
+
+                                        _prescr2.ID = 0
+
+                                End Select
+                                ' Reloads the list so the deleted entry disappears from the combo
+                                ' box.
+                                HentData()
+                            End If
+                        End If
+                    End If
+
+                Case OPUS.Main.OpusCountry.Norway
+
+                    ' The index is kept before HentData reloads the list, so the selection can be
+                    ' restored next to where the deleted entry was.
+                    Dim currentSelectedIndex As Integer
+
+                    currentSelectedIndex = lstReceipt.SelectedIndex
+
+                    If currentSelectedIndex <> -1 Then
+                        Dim lstItem As Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem = lstReceipt.SelectedItem
+
+                        'Save the indicated text in the list and check ItemData
+                        Dim receiptID As Integer
+                        Dim receiptText As String
+                        receiptID = lstItem.ItemData
+                        receiptText = lstItem.ItemString
+
+                        If receiptID <> 0 Then
+                            'There is an ID on the receipt, so remove connection and then the receipt
+
+                            Dim Melding1 = String.Format(LoadResString(3932), receiptText)
+
+                            If UI.General.UserMessage.ShowQuestion(Me, Melding1) = System.Windows.Forms.DialogResult.Yes Then
+
+                                sSQL = "DELETE FROM lnkPrescriptionList WHERE Utskrifter_ID = " & receiptID
+                                sqlExecute(sSQL, 0, True)
+
+                                sSQL = "DELETE FROM Utskrifter WHERE ID = " & receiptID
+                                sqlExecute(sSQL, 0, True)
+
+                                HentData()
+
+                                ' The list is reloaded first, then the selection is restored and
+                                ' the deleted ID is removed from the selected list.
+                                SetSelectedIndexOnLstReceipt(currentSelectedIndex)
+                                NOSetInactiveItem(receiptID)
+                                NORefreshAfterDelete(receiptID)
+
+                            End If
+                        End If
+
+                    End If
+
+                Case OPUS.Main.OpusCountry.Estonia
+
+
+                    Dim cbIndex1 As Short
+                    Dim Comboitem1 As String
+
+
+                    cbIndex1 = cboReceipt.SelectedIndex
+
+                    If Not cbIndex1 = -1 Then
+                        'Save the indicated text in the combobox and check ItemData
+                        Comboitem1 = Microsoft.VisualBasic.Compatibility.VB6.GetItemString(cboReceipt, cbIndex1)
+                        Dim itemData As Integer = Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cboReceipt, cbIndex1)
+
+                        If itemData <> 0 Then
+                            'There is an ID on the receipt, so remove connection and then the receipt
+
+                            Dim Melding1 = String.Format(LoadResString(3932), Comboitem1)
+
+                            If UI.General.UserMessage.ShowQuestion(Me, Melding1) = System.Windows.Forms.DialogResult.Yes Then
+
+
+                                Dim sql1 As String = "DELETE FROM lnkPrescriptionList WHERE Utskrifter_ID = " & itemData
+                                sqlExecute(sql1, 0, True)
+
+                                Dim sql As String = "DELETE FROM Utskrifter WHERE ID = " & itemData
+
+                                sqlExecute(sql, 0, True)
+
+                                HentData()
+                            End If
+                        End If
+                    End If
+                ' Denmark has no saved prescriptions to delete here.
+                Case OPUS.Main.OpusCountry.Denmark
+            End Select
+            ' Runs even when nothing was deleted or the question was answered No.
+            SetModified(False)
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "Reseptutskrift.Delete")
+        End Try
+
+    End Sub
+
+    Private Sub cmdDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDelete.Click
+        Delete()
+    End Sub
+
 End Class

@@ -279,4 +279,47 @@ Partial Friend Class Reseptutskrift
         End Try
     End Sub
 
+    Private Sub NewSpecial()
+        'opretter ny spec. resept
+
+        Try
+            ClearFields()
+
+            EnableFields(True)
+
+            ' The button state is set before ApplyPermissions so the permission rules are applied
+            ' on top of it.
+            PermissionProvider.SetState(cmdPrint, True)
+            PermissionProvider.ApplyPermissions()
+
+            _newSpecialReg = True
+
+            ' Only Sweden switches panels and calls SetModified. Other countries only get the
+            ' cleared, enabled fields and the _newSpecialReg flag.
+            Select Case _opusDbCountry
+                Case OPUS.Main.OpusCountry.Sweden
+                    pnlSweden.Visible = False
+                    pnlSwedishSpecial.Visible = True
+
+                    ' Only values 1 and 2 choose a medicament. Any other value clears neither item
+                    ' and marks neither as special.
+                    Select Case scrollMedicament.Value
+                        Case 1 'medicament 1
+                            ClearItems(True, False)
+
+                            _prescr1.Special = True
+                        Case 2 'medicament 2
+                            ClearItems(False, True)
+
+                            _prescr2.Special = True
+                    End Select
+                    txtSpecName.Focus()
+                    SetModified(True)
+            End Select
+
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "Reseptutskrift.cmdNewSpec_Click")
+        End Try
+    End Sub
+
 End Class 'class form
