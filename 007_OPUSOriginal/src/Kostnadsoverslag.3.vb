@@ -16,7 +16,6 @@ Partial Friend Class Kostnadsoverslag
 
 
 
-
     Private Sub PrintGrid()
         Try
             Dim tmpRecordset As ADODB.Recordset
@@ -254,6 +253,168 @@ Partial Friend Class Kostnadsoverslag
             HandleError(er, "Kostnadsoverslag, PrintGrid")
         End Try
 
+    End Sub
+
+    Private Sub IniGrid()
+        Dim i As Integer
+        ' Columns 0–13 are always appended. Norway (its VAT columns, as SetColumnMappings places them) gets four more, up to 17, and only its
+        ' branch below touches the _colVat* indices.
+        Dim iMax As Integer = 13
+        If OpusLang = UpgradeSupport.LANG.NORWAY Then iMax = 17
+        For i = 0 To iMax
+            arrGrid.AppendColumn()
+        Next
+
+        TDBGrid.DataSource = arrGrid.DataTable
+        ' The rightmost visible column is stretched to fill any width the grid has left over.
+        TDBGrid.ExtendRightColumn = True
+        With TDBGrid.Splits(0)
+            .Style.Padding.Left = 3
+            .Style.Padding.Right = 3
+            With .DisplayColumns
+                ' Column 0 carries the journal ID that PrintGrid uses to match print texts, so it
+                ' is kept in the data but never shown.
+                .Item(0).Visible = False
+
+                If OpusLang = 3 Then
+                    .Item(1).Width = 55
+                Else
+                    .Item(1).Width = 30
+                End If
+                TDBGrid.Columns(1).Caption = LoadResString(4013)
+                .Item(2).Width = 40
+                TDBGrid.Columns(2).Caption = LoadResString(4014)
+                If OpusLang = 3 Then
+                    .Item(3).Width = 60
+                Else
+                    .Item(3).Width = 45
+                End If
+                TDBGrid.Columns(3).Caption = LoadResString(4015)
+                If OpusLang = 3 Then
+                    .Item(4).Width = 50
+                Else
+                    .Item(4).Width = 25
+                End If
+                TDBGrid.Columns(4).Caption = LoadResString(4016)
+                .Item(5).Width = 40
+                TDBGrid.Columns(5).Caption = LoadResString(4017)
+
+                If OpusLang = 2 Then
+                    TDBGrid.Columns(8).Caption = LoadResString(7002)
+                    TDBGrid.Columns(8).NumberFormat = "Fixed"
+                    .Item(8).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(8).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Near
+                    .Item(colInsurance2).Width = 70
+                    TDBGrid.Columns(colInsurance2).Caption = LoadResString(7003)
+                    TDBGrid.Columns(colInsurance2).NumberFormat = "Fixed"
+                    .Item(colInsurance2).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colInsurance2).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Near
+                    .Item(colPatPayAmount).Width = 70
+                    TDBGrid.Columns(colPatPayAmount).Caption = LoadResString(3978)
+                    TDBGrid.Columns(colPatPayAmount).NumberFormat = "Fixed"
+                    .Item(colPatPayAmount).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colPatPayAmount).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Near
+
+                ElseIf OpusLang = UpgradeSupport.LANG.NORWAY Then
+                    ' Column 8 is shown only for OpusLang 1 and 2. Elsewhere its width is set to 0
+                    ' so that PrintGrid's width sum does not count it.
+                    .Item(8).Width = 0
+                    .Item(8).Visible = False
+                    .Item(colInsurance2).Width = 80
+                    TDBGrid.Columns(colInsurance2).Caption = ProjectResources.KOSTOV_SocialInsuranceShare
+                    TDBGrid.Columns(colInsurance2).NumberFormat = "Fixed"
+                    .Item(colInsurance2).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colInsurance2).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Near
+                    .Item(colPatPayAmount).Width = 75
+                    TDBGrid.Columns(colPatPayAmount).Caption = ProjectResources.KOSTOV_PatientShare
+                    TDBGrid.Columns(colPatPayAmount).NumberFormat = "Fixed"
+                    .Item(colPatPayAmount).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colPatPayAmount).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Near
+
+                    ' The numeric VAT rate stays in the data hidden, and the text column beside it
+                    ' is what the user sees.
+                    .Item(_colVatRate).Width = 0
+                    .Item(_colVatRate).Visible = False
+                    TDBGrid.Columns(_colVatRateText).Caption = ProjectResources.KOSTOV_VatRate
+                    .Item(_colVatRateText).Width = 60
+                    .Item(_colVatRateText).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(_colVatRateText).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    TDBGrid.Columns(_colVatAmount).Caption = ProjectResources.KOSTOV_Vat
+                    TDBGrid.Columns(_colVatAmount).NumberFormat = "Fixed"
+                    .Item(_colVatAmount).Width = 50
+                    .Item(_colVatAmount).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(_colVatAmount).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    TDBGrid.Columns(_colPriceIncVat).NumberFormat = "Fixed"
+                    TDBGrid.Columns(_colPriceIncVat).Caption = ProjectResources.KOSTOV_FeeInclVat
+                    TDBGrid.Columns(_colPriceIncVat).NumberFormat = "Fixed"
+                    .Item(_colPriceIncVat).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(_colPriceIncVat).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+
+                ElseIf OpusLang = 4 Then ' Island
+                    .Item(8).Width = 0
+                    .Item(8).Visible = False
+                    .Item(colInsurance2).Width = 70
+                    TDBGrid.Columns(colInsurance2).Caption = "E.gr. TR"
+                    TDBGrid.Columns(colInsurance2).NumberFormat = "Fixed"
+                    .Item(colInsurance2).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colInsurance2).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Near
+                    .Item(colPatPayAmount).Width = 70
+                    TDBGrid.Columns(colPatPayAmount).Caption = "Sjúkl."
+                    TDBGrid.Columns(colPatPayAmount).NumberFormat = "Fixed"
+                    .Item(colPatPayAmount).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colPatPayAmount).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Near
+
+                ElseIf OpusLang = 1 Then
+                    .Item(8).Width = 70
+                    TDBGrid.Columns(8).Caption = "Ref pris"
+                    TDBGrid.Columns(8).NumberFormat = "Fixed"
+                    .Item(8).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(8).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colInsurance2).Width = 70
+                    TDBGrid.Columns(colInsurance2).Caption = "Tandv stöd"
+                    TDBGrid.Columns(colInsurance2).NumberFormat = "Fixed"
+                    .Item(colInsurance2).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colInsurance2).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colPatPayAmount).Width = 70
+                    TDBGrid.Columns(colPatPayAmount).Caption = "Patientavg"
+                    TDBGrid.Columns(colPatPayAmount).NumberFormat = "Fixed"
+                    .Item(colPatPayAmount).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                    .Item(colPatPayAmount).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                Else
+                    ' Countries without a branch of their own show neither insurance nor patient
+                    ' share columns.
+                    .Item(8).Width = 0
+                    .Item(8).Visible = False
+                    .Item(colInsurance2).Width = 0
+                    .Item(colInsurance2).Visible = False
+                    .Item(colPatPayAmount).Width = 0
+                    .Item(colPatPayAmount).Visible = False
+                End If
+                .Item(colHon).Width = 70
+                TDBGrid.Columns(colHon).Caption = "Behandl pris"
+                TDBGrid.Columns(colHon).NumberFormat = "Fixed"
+                .Item(colHon).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                .Item(colHon).HeadingStyle.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
+                ' Column 6 is visible only for OpusLang 2.
+                If OpusLang = 2 Then
+                    .Item(6).Width = 35
+                Else
+                    .Item(6).Width = 0
+                    .Item(6).Visible = False
+                End If
+                TDBGrid.Columns(6).Caption = LoadResString(2038)
+                .Item(6).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Center
+                TDBGrid.Columns(7).Caption = LoadResString(4018) & " inkl tillstånd"
+                .Item(7).Style.WrapText = True
+                .Item(7).Width = 415
+                ' The code and insurance system columns are data-only and never shown.
+                .Item(colKode).Width = 0
+                .Item(colKode).Visible = False
+                .Item(colInsuranceSystem).Width = 0
+                .Item(colInsuranceSystem).Visible = False
+            End With
+        End With
+        TDBGrid.RecordSelectors = False
     End Sub
 
 End Class
