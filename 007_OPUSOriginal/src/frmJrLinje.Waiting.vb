@@ -8,6 +8,21 @@
 ' SaveData(ID, DefaultJaw:=...) signature (Lagre), the windows frm_KjeveOrt, frmEpicrisis, HenvNy, frmMotivation and 032's
 ' frmMessageBox, Patient/Customer members (CountySetting, CostCenter, HasDNumber ...), FKServiceVersion members, THStatBas,
 ' Svensk's SeValidate and risk members, and members of this form that wait here themselves (ShowJaw, HentData ...).
+' Re-checked s6-e7 (each tried back in its own piece, LoadForm in .2, SaveData in .8, with the waiting members they call):
+' LoadForm waits for FillcboNODekning (20 calls), FillcboIsDekning/FillcboIsRef/SelectItemInCboRefIs, VisRegBehTid (5),
+' PasHarFrikort, JOURNAL1.FillcboISO3950Sites, MajorApplicationType.PublicDentalService/Vokenbarnehage, EconomyType.ExtSolvono,
+' ExternalServiceValidFor.JournalEntry, ExternalServiceTypeID.SolvonoReportDeflection, ButtonName.ReportDeflectionButtonText
+' (GetButtonText keys on the member's ToString, so an alias of ButtonDeflectionReport could change that key), RecordSettings.
+' JRE_UseRsHighRefPriceEnabled/TTE_TimeTakstEnabledSierra, and through HentData/SetPermissions/SetCountyLists/PrepareForPermissions
+' on SetTreatmentsDataGridView, Permission.FileCreate/Changeproperty, Entity.fTreatment_Edit*, Patient.CountySetting/
+' ConnectedToCounty. SaveData waits for LagreNorsk/LagreFinsk/LagreIslandsk (no copy stands for this form; frmNoEndreRefusjon's
+' LagreNorsk* write its own controls), ParseAlternativeId, Enums.PriceTypeEnum, frmDKDiagnostic (left out by frm*),
+' Patient.UpdatePatientSubscription (049 leaves it out), EmployeeType.STUDENT (022 holds STUDENT and Student, one name to VB),
+' and through CheckMotivation/GetATBNumber/SkapaAb/CreateSeDentalCareContract on frmMotivation, FKServiceVersion.Version20/22,
+' MajorApplicationType.Care and TandenSaveDentalCareContract. SettingType.Global_ and RdbString stand now (022).
+' SettAvListe's Data.DataRow: in namespace OPUS.Original the containing namespace OPUS.Data is found before any import, so
+' neither a file alias `Data = System.Data` (tried) nor a project one (same rule; it would reach every file) mends it: only
+' the line itself naming System.Data.DataRow would.
 Option Strict Off
 Option Explicit On
 Imports OPUS.Data

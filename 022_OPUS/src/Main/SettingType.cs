@@ -65,6 +65,10 @@ namespace OPUS.Main
         StandardOption = GroupEconomic,
         // 055's frmPrintRecallCard reads its recall card settings at this scope: 070 seeds them (group 13000) with
         // setting type 5, and the form saves them with the owner-less SaveSetting, which writes at the seeded type.
-        Global = User
+        Global = User,
+        // 007's frmJrLinje (a VB file) reads the same scope under Global_, VB's name for its keyword Global.
+        Global_ = Global,
+        // 007's frmJrLinje saves material rows with setting 216 read under this name, as frmMaterials reads it (FieldDisplayControl).
+        RdbString = FieldDisplayControl
     }
 }
