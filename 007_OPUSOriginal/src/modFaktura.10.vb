@@ -76,24 +76,36 @@ Partial Public Module modFaktura
                 strRefNo = strRefNo & "0"
             End If
 
-            For j = Len(strRefNo) To 1 Step -1
-                n = Val(Mid(strRefNo, j, 1))
-                n = n * k
-                If Len(CStr(n)) = 2 Then n = Val(Mid(n, 1, 1)) + Val(Mid(n, 2, 1))
-                Select Case k
-                    Case 1
-                        k = 2
-                    Case 2
-                        k = 1
-                End Select
-                Sum = Sum + Val(n)
-            Next j
-
-            n = (10 - (Sum Mod 10)) Mod 10
-            strRefNo = strRefNo & n
+            strRefNo = AddNOCRCheckDigit(strRefNo)
         End If
 
         MakeNOCR = strRefNo
+    End Function
+
+    ''' <summary>
+    ''' The MOD10 check digit MakeNOCR appends to a new reference (weights 2,1,2,... from the right, digit sums).
+    ''' </summary>
+    Public Function AddNOCRCheckDigit(ByVal strRefNo As String) As String
+        Dim n, j As Short
+        Dim k As Short = 2
+        Dim Sum As Short = 0
+
+        For j = Len(strRefNo) To 1 Step -1
+            n = Val(Mid(strRefNo, j, 1))
+            n = n * k
+            If Len(CStr(n)) = 2 Then n = Val(Mid(n, 1, 1)) + Val(Mid(n, 2, 1))
+            Select Case k
+                Case 1
+                    k = 2
+                Case 2
+                    k = 1
+            End Select
+            Sum = Sum + Val(n)
+        Next j
+
+        n = (10 - (Sum Mod 10)) Mod 10
+        strRefNo = strRefNo & n
+        Return strRefNo
     End Function
 
     Public Function MakeIsOCR(ByRef strRefNo As String, ByRef strOCRID As String, ByRef FaktNo As String) As String

@@ -12,4 +12,13 @@ Public Class FakturaOcrTests
         Assert.Equal(modFaktura.MakeNCheckOCR("123,45"), modFaktura.MakeNCheckOCR("123.45"))
     End Sub
 
+    ' The OCR CreateOCR stores for an invoice (modFaktura.MakeNOCR): OCRID "12", invoice number 12345 with NoX "01" as
+    ' "12" & "001234501", the first free suffix 0, then the MOD10 digit (weights 2,1,2,... from the right, digit sums).
+    <Fact>
+    Public Sub InvoiceReferenceEndsInItsMod10CheckDigit()
+        Assert.Equal("1200123450103", modFaktura.AddNOCRCheckDigit("120012345010"))
+        ' 8*2 = 16 counts 1+6; the sum 67 gives 3.
+        Assert.Equal("79927398713", modFaktura.AddNOCRCheckDigit("7992739871"))
+    End Sub
+
 End Class
