@@ -1,4 +1,4 @@
-// Written from its callers: frmPrintRecallCard calls 022's Functions.NotDBNull* and OpusConvertDBNull.NullTo* conversions in
+// Written from its callers: frmPrintRecallCard (and UIScheduler.AddRowsToAutoInvoiceAndDoInvoice, NullToDecimal) calls 022's Functions.NotDBNull* and OpusConvertDBNull.NullTo* conversions in
 // the extension form (row["X"].NotDBNullInt()); they stand nowhere in that form (018 writes the same for its own
 // screens; Functions cannot take them, see there). These hand on to 022's conversions.
 using OPUS.General;
@@ -13,5 +13,6 @@ namespace OPUS.UI.Scheduler
         public static int NullToInt(this object o) { return OpusConvertDBNull.NullToInt(o); }
         public static string NullToString(this object o) { return OpusConvertDBNull.NullToString(o); }
         public static byte NullToByte(this object o) { return OpusConvertDBNull.NullToByte(o); }
+        public static decimal NullToDecimal(this object o) { return OpusConvertDBNull.NullToDecimal(o); }
     }
 }

@@ -8,7 +8,6 @@
 //   private void PrintAbsentee(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'PrintAbsenteeLetter' and no accessible extension method 'PrintAbsenteeLetter' accepting a first argument of type 'UIScheduler' could be found
 //   private void DeletePreblock_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblock' and no accessible extension method 'DeletePreblock' accepting a first argument of type 'UIScheduler' could be found
 //   private void DeletePreblockSerie_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblockSerie' and no accessible extension method 'DeletePreblockSerie' accepting a first argument of type 'UIScheduler' could be found
-//   private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'SaveBooking' and no accessible extension method 'SaveBooking' accepting a first argument of type 'UIScheduler' could be found
 //   private void EditPreDef_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBookingModel' and no accessible extension method 'OpenBookingModel' accepting a first argument of type 'UIScheduler' could be found
 //   private void DeleteBooking(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeleteBooking' and no accessible extension method 'DeleteBooking' accepting a first argument of type 'UIScheduler' could be found
 //   private void DisplaySearch()  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
@@ -412,21 +411,6 @@ namespace OPUS.UI.Scheduler
 			_appGrid.ResetBlocking();
 			// Removing a whole series touches many dates, so the bookings are reloaded.
 			PopulateBookings(true,true,true);
-		}
-
-		private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)
-		{
-			Booking booking = (Booking)e.TimeSlot;
-			Cursor.Current = Cursors.WaitCursor;
-			ArrayList al = new ArrayList();
-			al.Add(booking);
-
-			// Saves only this booking, then reloads the bookings so the grid shows the stored
-			// text.
-			objUI.SaveBooking(frmScheduler, al, null, false, false, false, _objUI.dsSchedulerBooking, true, true, false, false); 
-		
-			PopulateBookings(true,true,false);
-			Cursor.Current = Cursors.Default;
 		}
 
 		private void EditPreDef_Click(object sender, System.EventArgs e)

@@ -379,5 +379,20 @@ namespace OPUS.UI.Scheduler
 			PopulatePlannerNotes();
 			_appGrid.Invalidate();
 		}
+
+		private void BookingTextEditCompleted(object sender, OpusAppEventArgs e)
+		{
+			Booking booking = (Booking)e.TimeSlot;
+			Cursor.Current = Cursors.WaitCursor;
+			ArrayList al = new ArrayList();
+			al.Add(booking);
+
+			// Saves only this booking, then reloads the bookings so the grid shows the stored
+			// text.
+			objUI.SaveBooking(frmScheduler, al, null, false, false, false, _objUI.dsSchedulerBooking, true, true, false, false); 
+		
+			PopulateBookings(true,true,false);
+			Cursor.Current = Cursors.Default;
+		}
 	}
 }

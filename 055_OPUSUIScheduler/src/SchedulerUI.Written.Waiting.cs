@@ -25,7 +25,6 @@ namespace OPUS.UI.Scheduler
             f.DragOutsideCompleted += DragOutsideCompleted;
             f.GridSelectionChanged += GridSelectionChanged;
             f.DoubleClickInGridArea += DoubleClickInGridArea;
-            f.BookingTextEditCompleted += BookingTextEditCompleted;
             f.CreateOrDeleteThankYouForVisitingSms += CreateOrDeleteThankYouForVisitingSms;
             f.SalesOfferSms += SalesOfferSms;
             f.EditPreDef += EditPreDef_Click;

@@ -139,6 +139,7 @@ namespace OPUS.UI.Scheduler
             f.BeforeResizeBooking += BeforeResizeBooking;
             f.BookingResizing += BookingResizing;
             f.DoubleClickVirtualBooking += DoubleClickVirtualBooking;
+            f.BookingTextEditCompleted += BookingTextEditCompleted;
             f.Form_Activated += Form_Activated;
             f.EditViewPreblock += EditViewPreblock_Click;
             f.LstEmployee_DrawItem += listViewBookingCategory_DrawItem;

@@ -8,7 +8,7 @@
 //   public void OpenPreblock(Form parentForm)  --  CS0246: The type or namespace name 'frmPreblock' could not be found
 //   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found
 //   public void OpenPlannerDialog()  --  CS0246: The type or namespace name 'frmPlanner' could not be found
-//   internal DialogResult OpenNewBooking(bool openForm, Form parentForm, ArrayList arrBookings  --  CS0103: The name 'CallCenterBookingIsOk' does not exist in the current context (it waits below; SaveBooking waits in UIScheduler.6.Waiting.cs; ValidateBookings is written)
+//   internal DialogResult OpenNewBooking(bool openForm, Form parentForm, ArrayList arrBookings  --  CS0103: The name 'CallCenterBookingIsOk' does not exist in the current context (it waits below; SaveBooking and ValidateBookings build)
 //   private bool CallCenterBookingIsOk(TimeSlots workingHours, Booking booking)  --  CS0117: 'PlannerSettings' does not contain a definition for 'InheritEmpBooking'
 //   public void OpenTreatment(Treatment treatment)  --  CS0246: The type or namespace name 'TreatmentUI' could not be found
 using System;

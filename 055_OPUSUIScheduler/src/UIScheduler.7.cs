@@ -176,5 +176,172 @@ namespace OPUS.UI.Scheduler
 
             return true;
         }
+
+        /// <summary>
+        /// Creates an automatic invoice for the booking's treatments. The steps run in a fixed
+        /// order: link the treatments, total them, reserve an invoice number, insert the invoice,
+        /// write its journal line, mark the treatments as invoiced, then add OCR.
+        /// </summary>
+        internal void AddRowsToAutoInvoiceAndDoInvoice(int bookingID)
+        {
+            List<SqlParameter> sqlParameters = new List<SqlParameter>
+            {
+                new SqlParameter("@Booking_ID", bookingID)
+            };
+
+            // Links every treatment record on the booking to the booking model with AutoInvoice =
+            // 1. The row count returned by this insert decides whether an invoice is made at all.
+            string insertScript =
+                "DECLARE @BookingModelID INT = (SELECT BookingModel_ID FROM BaseBookingObject WHERE BaseBookingID = @Booking_ID);\r\n" +
+                "INSERT INTO lnkDentalRecordBookingModel ([Journal_ID], [BookingModel_ID], [AutoInvoice]) \r\n" +
+                "SELECT LBT.DentalRecord_ID, @BookingModelID, 1 FROM lnkBookingTreatment LBT WHERE Booking_ID = @Booking_ID; ";
+
+            int rowsAffected = DatabaseFactory.ExecuteNonQuery(insertScript, null, sqlParameters, 30);
+            // If no treatment rows were linked, the booking has nothing to bill, so the method
+            // returns before any invoice number is used.
+            if (rowsAffected == 0)
+            {
+                return;
+            }
+
+            sqlParameters = new List<SqlParameter>
+            {
+                new SqlParameter("@Booking_ID", bookingID)
+            };
+
+            // Each treatment is billed at Hon minus FkHon, with a missing FkHon counted as 0. For
+            // example, Hon 500 and FkHon 120 bills 380, and Hon 500 with FkHon NULL bills 500.
+            string selectScript =
+                "SELECT J.ID, (J.Hon - ISNULL(J.FkHon, 0)) AS Hon FROM lnkBookingTreatment LBT \r\n" +
+                "INNER JOIN Journal J ON J.ID = LBT.DentalRecord_ID \r\n" +
+                "WHERE Booking_ID = @Booking_ID; ";
+
+            var dataSet = DatabaseFactory.ExecuteDataSet(selectScript, null, sqlParameters);
+
+            List<int> dentalRecords = new List<int>();
+            decimal invoiceSum = 0;
+            // Collects the record IDs for the later "invoiced" update and totals the billed
+            // amounts in the same pass.
+            foreach (DataRow row in dataSet.Tables[0].Rows)
+            {
+                dentalRecords.Add((int) row["ID"]);
+                invoiceSum += row["Hon"].NullToDecimal();
+            }
+
+            // Math.Round on a decimal rounds to even by default. For example, 100.005 becomes
+            // 100.00 and 100.015 becomes 100.02.
+            invoiceSum = Math.Round(invoiceSum, 2);
+
+            sqlParameters = new List<SqlParameter>
+            {
+                new SqlParameter("@RID", _opusGlobal.ActiveBusiness.BLID)
+            };
+
+            // A business with no stored InvoiceNo reads as 0, so its first automatic invoice is
+            // number 1.
+            string nextInvoiceNoSelect = "SELECT ISNULL(InvoiceNo, 0) FROM BusinessActor WHERE BusinessLicenseID = @RID ";
+            int nextInvoiceNo = DatabaseFactory.ExecuteScalar(nextInvoiceNoSelect, null, sqlParameters);
+            nextInvoiceNo++;
+
+            sqlParameters = new List<SqlParameter>
+            {
+                new SqlParameter("@RID", _opusGlobal.ActiveBusiness.BLID),
+                new SqlParameter("@FaktNo", nextInvoiceNo)
+            };
+
+            // The incremented number is written back before the invoice row is inserted, so the
+            // stored value is always the last number handed out.
+            string nextInvoiceNoUpdate = "UPDATE BusinessActor SET InvoiceNo = @FaktNo WHERE BusinessLicenseID = @RID ";
+            DatabaseFactory.ExecuteNonQueryNoTrans(nextInvoiceNoUpdate, sqlParameters);
+
+            short daysToDue = _opusGlobal.ActiveBusiness.DaysToDue;
+            short daysDueToReminder1 = _opusGlobal.ActiveBusiness.DaysDueToReminder1;
+
+            // The setting is compared as the string "True". When it matches, the enterprise's due
+            // and reminder days replace the business's own values.
+            if (_opusGlobal.ActiveBusiness.UseEnterpriseEcoSettings == "True")
+            {
+                daysToDue = _opusGlobal.ActiveEnterprise.DaysToDue;
+                daysDueToReminder1 = _opusGlobal.ActiveEnterprise.DaysDueToReminder1;
+            }
+
+            // The invoice date keeps its time of day. The reminder and due dates are cut to
+            // midnight. For example, created at 14:30 on the 10th with 14 days to due, the due
+            // date is the 24th at 00:00.
+            DateTime dt = DateTime.Now.AddSeconds(2);
+            DateTime nextReminder = dt.AddDays(daysDueToReminder1).Date;
+            DateTime dueDate = dt.AddDays(daysToDue).Date;
+
+            // ok, fakta er på plass, da kan vi insert'e ny faktura
+            sqlParameters = new List<SqlParameter>
+            {
+                new SqlParameter("@BID", _opusGlobal.ActiveEmployee.ELID),
+                new SqlParameter("@RID", _opusGlobal.ActiveBusiness.BLID),
+                new SqlParameter("@PID", _opusGlobal.ActiveCustomer.ActorID),
+                new SqlParameter("@NextNo", nextInvoiceNo),
+                new SqlParameter("@InvoiceSum", invoiceSum),
+                new SqlParameter("@NestePurring", nextReminder),
+                new SqlParameter("@Dato", dt),
+                new SqlParameter("@Forfall", dueDate)
+            };
+
+            // A new invoice starts fully unpaid, with RestBel equal to Bel and Betalt 0.
+            // OriginalDueDate is set to the same value as Forfall.
+            string invoiceInsert =
+                "INSERT INTO Betaling(BID, RID, PID, [No], NoX, Bel, RestBel, PurreStatus, Betalt, NestePurring, Dato, Forfall, Slettet, PL, [Type], OCR, OriginalDueDate)\r\n" +
+                "VALUES(@BID, @RID, @PID, @NextNo, NULL, @InvoiceSum, @InvoiceSum, 0, 0, @NestePurring, @Dato, @Forfall, 0, 1, 9, NULL, @Forfall);\r\n" +
+                "SELECT @@IDENTITY; ";
+
+            // SELECT @@IDENTITY returns the new invoice's ID. That ID links the journal line, the
+            // treatment records and the OCR reference.
+            int fID = DatabaseFactory.ExecuteScalar(invoiceInsert, null, sqlParameters);
+
+            // The displayed invoice number is the counter with a "P-" prefix, so number 42 shows
+            // as "P-42".
+            string fakturaNo = "P-" + nextInvoiceNo.ToString();
+
+            sqlParameters = new List<SqlParameter>
+            {
+                new SqlParameter("@UserID", _opusGlobal.ActiveUser.UserID),
+                new SqlParameter("@BID", _opusGlobal.ActiveEmployee.ELID),
+                new SqlParameter("@RID", _opusGlobal.ActiveBusiness.BLID),
+                new SqlParameter("@PID", _opusGlobal.ActiveCustomer.ActorID),
+                new SqlParameter("@FaktID", fID),
+                new SqlParameter("@InvoiceSum", invoiceSum),
+                new SqlParameter("@Dato", dt),
+                new SqlParameter("@Tekst", string.Format(OPUS.BusinessLogic.Properties.Resources.InvoiceController_CreateInvoice, fakturaNo, invoiceSum.ToString(".00")))
+            };
+
+            // Adds one journal line for the invoice itself, carrying the total in FaktHon and text
+            // built from the invoice number and sum. The ".00" format writes 380 as "380.00" using
+            // the current culture's decimal separator.
+            string journalInsert =
+                "INSERT INTO Journal ([User_ID], BID, RID, AnBetID, PID, FaktID, Kode, Tekst, Dato, Fakturert, [Status], FaktHon, TVR99)\r\n" +
+                "VALUES (@UserID, @BID, @RID, NULL, @PID, @FaktID, 22000, @Tekst, @Dato,\t1, 'P', @InvoiceSum, 0); \r\n" +
+                "SELECT @@IDENTITY; ";
+
+            DatabaseFactory.ExecuteScalar(journalInsert, null, sqlParameters);
+
+            sqlParameters = new List<SqlParameter>
+            {
+                new SqlParameter("@FaktID", fID)
+            };
+
+            // The IDs are ints read from the database, so the list inserted into the SQL text
+            // holds only digits and commas.
+            string dentalRecordsString = string.Join(",", dentalRecords);
+
+            // Points each billed treatment record at the new invoice and flags it as invoiced.
+            string journalUpdate = "UPDATE Journal SET FaktID = @FaktID, Fakturert = 1 WHERE ID IN (" + dentalRecordsString + "); ";
+
+            DatabaseFactory.ExecuteNonQuery(journalUpdate, null, sqlParameters, 30);
+
+            // OCR is created last because it needs the invoice ID and runs only for businesses
+            // with OCR enabled.
+            if (modFaktura.IsOcrEnabled(_opusGlobal.ActiveBusiness.ActorID))
+            {
+                modFaktura.CreateOCR(fID);
+            }
+        }
     }
 }

@@ -3,7 +3,7 @@
 // UIScheduler.SaveBooking (which validates them: ValidateBookings), then handles what the form holds beside the
 // booking as the silent constructors and OpenNewBooking do: the quick-call entry and reminders (CreateSMS), the
 // next recall, the patient's removal from the list the booking was made from, and the printout.
-// Left out with UIScheduler.SaveBooking (see the project file).
+// Left out while CreateSMS and printBooking wait (see the project file).
 using System;
 using System.Collections;
 using System.Collections.Generic;

@@ -2,7 +2,7 @@
 // Moved unchanged from the frmBooking pieces; each member with its first error:
 //   public frmBooking(UIScheduler obj_UI, ArrayList arrBookings, int _newBookingID) (frmBooking.cs)  --  CS1061: UIScheduler does not contain a definition for SetToWaitingList (through CreateSMS; the silent SMS constructor)
 //   public frmBooking(UIScheduler obj_UI, ArrayList arrBookings, long _newBookingID, TimeSlots (frmBooking.cs)  --  CS1061: UIScheduler does not contain a definition for SetToWaitingList (through CreateSMS; the silent SMS constructor)
-//   private void cmdOK_Click(object sender, System.EventArgs e) (frmBooking.2.cs)  --  CS0103: The name Save does not exist in the current context (Save is written in frmBooking.Save.Written.cs, left out while UIScheduler.SaveBooking waits)
+//   private void cmdOK_Click(object sender, System.EventArgs e) (frmBooking.2.cs)  --  CS0103: The name Save does not exist in the current context (Save is written in frmBooking.Save.Written.cs, left out while CreateSMS and printBooking wait)
 //   private void CreateSMS(long newBookingID, bool createQS, bool deleteQS) (frmBooking.2.cs)  --  CS1061: UIScheduler does not contain a definition for SetToWaitingList
 //   private void cmdDelete_Click(object sender, System.EventArgs e) (frmBooking.2.cs)  --  CS0103: The name Delete does not exist in the current context (Delete waits)
 //   private void Delete() (frmBooking.2.cs)  --  CS1061: UIScheduler does not contain a definition for DeleteBooking

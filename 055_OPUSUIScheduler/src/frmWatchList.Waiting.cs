@@ -157,7 +157,7 @@ namespace OPUS.UI.Scheduler
         }
 
 
-        // waits for: The type or namespace name 'frmChooseAbsenteeLetter' could not be found; UIScheduler.SaveBooking (waits in UIScheduler.6.Waiting.cs) and PrintAbsenteeLetter (stands nowhere)
+        // waits for: The type or namespace name 'frmChooseAbsenteeLetter' could not be found; UIScheduler.PrintAbsenteeLetter (stands nowhere)
         private void cmdPrintAbsentee_Click(object sender, EventArgs e)
         {
             OpusGlobal _opusGlb = OpusGlobal.Instance();

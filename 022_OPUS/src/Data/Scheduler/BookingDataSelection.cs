@@ -20,6 +20,10 @@ namespace OPUS.Data.Scheduler
         All_ = Period | Resource | Employee | Patient | User | Treatment | BookingHistory | SMS,
         // 055's frmBooking reads the day's bookings with all their details: every table, as the appointment book.
         BookingSortableAll = All_,
-        BookingDetailSortableAll = All_
+        BookingDetailSortableAll = All_,
+        // 055's UIScheduler.SaveBooking names these in another version's form: the Booking row comes with every selection.
+        BOOKING = None,
+        TREATMENT = Treatment,
+        LINKED_FORM = 512 // new: SaveBooking also asks for the booking's linked forms; the fetcher selects no such table (512: the next free flag)
     }
 }
