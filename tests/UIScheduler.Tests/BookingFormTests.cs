@@ -36,5 +36,22 @@ namespace UIScheduler.Tests
             Assert.True(e is System.Security.VerificationException, e.ToString());
             Assert.Equal("You are not logged in.", e.Message);
         }
+
+        // Saving a booking that the book has not fetched reads it first from the server (the booking with its treatments
+        // and linked forms): without a login the server answers with its own error.
+        [Fact]
+        public void SaveBookingGoesUpToTheServersLogin()
+        {
+            var ui = (OPUS.UI.Scheduler.UIScheduler)FormatterServices.GetUninitializedObject(typeof(OPUS.UI.Scheduler.UIScheduler));
+            var booking = new Booking(null, null, 7, 5, 1, 9, 0, 30, "", "", "", "", System.Drawing.Color.White, true, "");
+            booking.Date = new DateTime(2026, 3, 4, 9, 0, 0);
+            var dsBooking = new DataSet();
+            dsBooking.Tables.Add("Booking").Columns.Add("BookingID", typeof(long));
+            MethodInfo save = typeof(OPUS.UI.Scheduler.UIScheduler).GetMethod("SaveBooking", BindingFlags.Instance | BindingFlags.NonPublic);
+            Exception e = Record.Exception(() => save.Invoke(ui, new object[] { new Form(), new System.Collections.ArrayList { booking }, null, false, false, false, dsBooking, true, false, false, false }));
+            e = e is TargetInvocationException ? e.InnerException : e;
+            Assert.True(e is System.Security.VerificationException, e.ToString());
+            Assert.Equal("You are not logged in.", e.Message);
+        }
     }
 }
