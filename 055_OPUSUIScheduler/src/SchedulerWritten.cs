@@ -88,7 +88,11 @@ namespace OPUS.UI.Scheduler
         MovedPatient = 4,
         MovedClinic = 5,
         MovedQuickCallSystem = 6,
-        CanceledClinic = 7
+        CanceledClinic = 7,
+        // UIScheduler.SetToWaitingList's names (as BookingHistoryType): the move to the quick-call list; the move to
+        // the TimeWatch list (022 eWatchList.TimeWatch, new) stands nowhere: new, after eBookingStatus's numbers.
+        MovedToQuickRecall = MovedQuickCallSystem,
+        MovedToTimeWatch = 12 // new
     }
 
     // A resource's type (Resource.ResourceType) as frmBooking compares it: its other pieces test the same

@@ -264,5 +264,14 @@ namespace OPUS.UI.Scheduler
             global.AuditAddRecord(null, new OPUS.Global.OpusAuditEventArgs(global.ActiveEmployee.ActorID, global.ActiveBusiness.ActorID, actorID, auditTable, 0, 0, auditType, auditEvent, AuditSeverity.Warning, text, false));
             return true;
         }
+
+        /// <summary>
+        /// Saves a waiting-list set (ghost bookings, their periods, treatment links and history; SetToWaitingList's
+        /// DSGhostBooking) through the scheduler service, as SchedulerUI saves its waiting list.
+        /// </summary>
+        internal void SaveWaitingListDynamic(DataSet dsWaitingList)
+        {
+            OPUS.Global.OpusGlobal.Instance().SchedulerWebService.SaveWaitingListDynamic(dsWaitingList);
+        }
     }
 }

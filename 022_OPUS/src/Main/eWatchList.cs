@@ -28,6 +28,11 @@ namespace OPUS.Main
 		// the control list stands nowhere: new, the next unused number.
 		QuickCall = QuickCallSystem,
 		NotArrivedPatient = Absentee,
-		Control = 7
+		Control = 7,
+		// 055's UIScheduler.SetToWaitingList names the quick-call list QuickRecall; its TimeWatch and OpenHealth lists
+		// stand nowhere in the first commit and no caller passes them: new, the next unused numbers.
+		QuickRecall = QuickCallSystem,
+		TimeWatch = 8, // new
+		OpenHealth = 9 // new
     };
 }
