@@ -804,5 +804,74 @@ namespace OPUS.UI.Scheduler
                 this.HandleError(ex);
             }
         }
+
+        private void cmdOK_Click(object sender, System.EventArgs e)
+        {
+            if (Save())
+            {
+                // When a patient list still has entries, the dialog stays open and moves on to the
+                // next free block for the next patient instead of closing.
+                if (GetNextPatient() == false)
+                {
+                    DialogResult = DialogResult.OK;
+                    Close();
+                }
+                else
+                {
+                    cmdNextFree_Click(sender, e);
+                }
+            }
+
+
+        }
+
+        private void CreateSMS(long newBookingID, bool createQS, bool deleteQS)
+        {
+            // When both flags are set, the quick-call entry is deleted and then created again, so
+            // the waiting list ends up with exactly one fresh entry.
+            if (createQS && deleteQS)
+            {
+                OpusGlobal.Instance().SchedulerWebService.DeleteQuickCallSystemFromWaitingListByBookingID(newBookingID, false);
+                objUI.SetToWaitingList(newBookingID, eWatchList.QuickCallSystem, false, "", _dsBooking);
+            }
+            else if (createQS)
+            {
+                objUI.SetToWaitingList(newBookingID, eWatchList.QuickCallSystem, false, "", _dsBooking);
+            }
+            else if (deleteQS)
+            {
+                OpusGlobal.Instance().SchedulerWebService.DeleteQuickCallSystemFromWaitingListByBookingID(newBookingID, false);
+            }
+
+            if (_objSMS.TestSMS() == SMS_State.Working
+                && _validSMS && _smsArray.Count > 0)
+            {
+                bool changeSMS = false;
+                foreach (DataSMS dataSms in _smsArray)
+                {
+                    if (dataSms.SMSDirty)
+                        changeSMS = true;
+                }
+
+                // SMS are processed when the reminder box is unchecked, so that deletions are
+                // carried through, or when something changed and the service state is OK. If the
+                // service has failed, dirty messages are marked for deletion and processed
+                // instead.
+                if (!chkSMS.Checked || (changeSMS && _objSMS.IsServiceStateOK(_booking.BusinessID, true)))
+                {
+                    ProcessSMSInBooking(newBookingID);
+                }
+                else if (_objSMS.IsFailed == true)
+                {
+                    foreach (DataSMS sms in _smsArray)
+                    {
+                        if (sms.SMSDirty)
+                            sms.Delete = true;
+                    }
+
+                    ProcessSMSInBooking(newBookingID);
+                }
+            }
+        }
     }
 }

@@ -842,5 +842,46 @@ namespace OPUS.UI.Scheduler
                 _warningStripLabel.Visible = false;
             }
         }
+
+        private void printBooking(List<Int64> bID)
+        {
+            DataSet dst = null;
+            ActiveReport r = null;
+            string overskrift = "";
+            string tekst = "";
+
+            // Danish Opus installs read report text type 100 for the active business; all others
+            // read type 101, using the business ID only when company-specific texts are enabled
+            // and 0 otherwise.
+            if (OpusGlobal.Instance().App.MinorType == MinorApplicationType.Opus && 
+                OpusGlobal.Instance().App.Country == OpusCountry.dk)
+            {
+                dst = OpusGlobal.Instance().MainWebService.GetReportTexts(OpusGlobal.Instance().ActiveBusiness.BLID, 100);
+            }
+            else
+            {
+                int BusinessUnitID = OpusGlobal.Instance().ActiveBusiness.UseCompanySpecificReportTexts ? OpusGlobal.Instance().ActiveBusiness.BLID : 0;
+
+                dst = OpusGlobal.Instance().MainWebService.GetReportTexts(BusinessUnitID, 101);
+            }
+
+            // Heading and text stay empty when no report text row exists.
+            if (dst.Tables["rptTekster"].Rows.Count > 0)
+            {
+                overskrift = Functions.NotDBNullString(dst.Tables["rptTekster"].Rows[0]["Overskrift"]);
+                tekst = tekst = Functions.NotDBNullString(dst.Tables["rptTekster"].Rows[0]["Tekst"]);
+            }
+
+            DataSet dsData = OpusGlobal.Instance().SchedulerWebService.GetBookingsForRecallCard(bID);
+
+            // The user's print setting decides between the mini appointment card and the full
+            // recall card.
+            if (PrintUI.PrintMiniAppmtCard())
+                r = new rptMiniAppmtCard(dsData, overskrift, tekst);
+            else
+                r = new rptRecallCard(dsData, "Booking", false, false, overskrift, tekst);
+
+            PrintUI.PrintReport(r, PrintType.Print);
+        }
     }
 }

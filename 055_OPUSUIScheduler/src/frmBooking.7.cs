@@ -1507,6 +1507,7 @@ namespace OPUS.UI.Scheduler
             this.cmdOK.TabIndex = 19;
             this.cmdOK.Text = "OK";
             this.cmdOK.UseVisualStyleBackColor = false;
+            this.cmdOK.Click += new System.EventHandler(this.cmdOK_Click);
             // 
             // frmBooking
             // 

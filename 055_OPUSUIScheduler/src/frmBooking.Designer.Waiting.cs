@@ -24,8 +24,6 @@ namespace OPUS.UI.Scheduler
             this.cmdList.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // frmBooking.7.cs line 679
             this.cmdQuickCall.Click += new System.EventHandler(this.cmdGetPatient_Click);
-            // frmBooking.7.cs line 1519
-            this.cmdOK.Click += new System.EventHandler(this.cmdOK_Click);
         }
     }
 }

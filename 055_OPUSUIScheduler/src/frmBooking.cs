@@ -691,5 +691,49 @@ namespace OPUS.UI.Scheduler
         }
 
         #endregion
+
+        /// <summary>
+        /// Nytt från 24 Maj 2007. Skapa enbart ny SMS. Bokningen är redan sparad i databasen av någon
+        /// annan form.
+        /// </summary>
+        public frmBooking(UIScheduler obj_UI, ArrayList arrBookings, int _newBookingID)
+        {
+            // Silent constructor: only the reminder is created for a booking another form has
+            // already saved. The dialog is never shown and closes at once.
+            this.Visible = false;
+            _silentBooking = true;
+            _objUI = obj_UI;
+            _bookings = arrBookings;
+            if (arrBookings.Count != 0)
+                _booking = (Booking)arrBookings[0];
+            else
+                _booking = null;
+            InitializeComponent();
+
+            Initialize();
+            CreateSMS(_newBookingID, false, false);
+            this.Close();
+        }
+
+        // Compatibilty version med ny version som tar admin och call center-inställningen i anropsklassens workinghours
+        public frmBooking(UIScheduler obj_UI, ArrayList arrBookings, long _newBookingID, TimeSlots workinghours)
+        {
+            this.Visible = false;
+            _silentBooking = true;
+            _objUI = obj_UI;
+            _bookings = arrBookings;
+            _workinghours = workinghours;
+            if (arrBookings.Count != 0)
+                _booking = (Booking)arrBookings[0];
+            else
+                _booking = null;
+            InitializeComponent();
+
+            if (Initialize())
+            {
+                CreateSMS(_newBookingID, false, false);
+            }
+            this.Close();
+        }
     }
 }

@@ -217,7 +217,9 @@ namespace OPUS.UI.General
 		// 032's ExaminationFormObject prints the dental examination with it; its twin in 049 prints the same report as Report.
 		DentalExamination = Report,
 		// 055's frmPrintRecallCard prints the recall cards (rptRecallCard) with it: the RecallCard profile.
-		ReminderCard = RecallCard
+		ReminderCard = RecallCard,
+		// 055's frmBooking prints the booking's appointment card (rptMiniAppmtCard, as frmScheduler does) with it.
+		Print = AppmtCard
 	}
 
 	/// <summary>
