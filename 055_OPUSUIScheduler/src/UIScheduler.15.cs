@@ -698,6 +698,107 @@ namespace OPUS.UI.Scheduler
         {
             return new frmGetBatchBookings(BatchObjectType.BatchPrint);
         }
+
+        internal DialogResult OpenNewBooking(bool openForm, Form parentForm, ArrayList arrBookings, string pride, TimeSlots workinghours, bool tagAutoInvoice)
+        {
+            // Without create permission the call returns Cancel before any validation or saving.
+            if (!OpusGlobal.Instance().Permission.HasAccess(Entity.Booking, Permission.Create))
+                return DialogResult.Cancel;
+
+            if (ValidateBookings(parentForm, arrBookings, openForm, openForm, false, false, true))
+            {
+                if (openForm)
+                {
+                    var f = new frmBooking(this, arrBookings, pride, workinghours);
+                    // The booking form may dispose itself while it is being constructed; Cancel is
+                    // returned in that case.
+                    if (f.IsDisposed)
+                        return DialogResult.Cancel;
+                    return f.ShowDialog(parentForm);
+                }
+                else
+                {
+                    if (arrBookings != null)
+                    {
+                        // Only the first booking is checked against the call-centre working hours;
+                        // the remaining bookings in the list are not checked.
+                        if (arrBookings.Count > 0 && !CallCenterBookingIsOk(workinghours, (Booking)arrBookings[0]))
+                            return DialogResult.Cancel;
+
+                        foreach (Booking booking in arrBookings)
+                        {
+                            if (booking.MoveNextRecall)
+                            {
+                                // An empty string means no new recall was made, and the booking
+                                // keeps its existing Recall_GUID.
+                                var newRecallGuiId = OpusGlobal.Instance().UpdateNextRecall(booking.Patient.ActorID, booking.RespEmployeeID, booking.Date);
+
+                                if (newRecallGuiId != "")
+                                {
+                                    booking.Recall_GUID = newRecallGuiId;
+                                }
+                            }
+                        }
+
+                    }
+                    // In the path that doesn't open a form, the bookings are saved directly into
+                    // dsSchedulerBooking; reading that property may first load it for the current
+                    // display range.
+                    if (SaveBooking(parentForm, arrBookings, null, true, openForm, openForm, dsSchedulerBooking, false, true, false, tagAutoInvoice))
+                    {
+                        UI.Scheduler.Booking savedBooking = null;
+                        if (arrBookings.Count != 0)
+                            savedBooking = (UI.Scheduler.Booking)arrBookings[0];
+
+                        long bookingId = 0;
+                        if (savedBooking.BookingID > 0)
+                        {
+                            bookingId = savedBooking.BookingID;
+                        }
+                        else
+                        {
+                            //finding booking
+                            foreach (DataRow row in dsSchedulerBooking.Tables["Booking"].Rows)
+                            {
+                                // After a save, a new row still keeps its pre-save BookingID as
+                                // the Original version, so a row whose current and original IDs
+                                // differ is the one that just got its ID. This only works before
+                                // AcceptChanges below, which resets Original to Current.
+                                if ((int)row["BookingID"] != (int)row["BookingID", DataRowVersion.Original])
+                                {
+                                    bookingId = (int)row["BookingID"];
+                                }
+                            }
+                        }
+
+
+                        frmBooking f = new frmBooking(this, arrBookings, bookingId, workinghours);
+
+                        // This must run after the ID lookup above, because it makes every row's
+                        // Original equal its Current value.
+                        this.dsSchedulerBooking.AcceptChanges();
+
+                        return DialogResult.Yes;
+                    }
+                    else
+                        return DialogResult.No;
+                }
+            }
+            return DialogResult.Cancel;
+        }
+
+        private bool CallCenterBookingIsOk(TimeSlots workingHours, Booking booking)
+        {
+
+            // This only blocks a booking when the inherit setting is on and working hours were
+            // supplied. An empty workingHours list always passes.
+            if (groupSettings[PlannerSettings.InheritEmpBooking].ValueToBool() && workingHours.Count > 0 && GetEmployeesStringForWorkingHours(workingHours, booking) == "")
+            {
+                UserMessage.ShowInformation(Properties.Resources.frmbooking_Callcenter_noSchedule);
+                return false;
+            }
+            return true;
+        }
     }
 
     #endregion

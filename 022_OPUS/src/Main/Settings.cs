@@ -340,7 +340,10 @@ namespace OPUS.Main
         PlannerSettUseBusiness = 57,
         boolSchedulerChangeView = 58,
         boolInitiateSchedulerBookingTextField = 59,
-        boolPreSetEmployeeFromCalcWorkHours = 61
+        boolPreSetEmployeeFromCalcWorkHours = 61,
+        // 055's UIScheduler.CallCenterBookingIsOk: in the call centre function (070's seeded setting 39 of group 3000,
+        // all working hours and bookings on the resources) a booking takes its employee from the working hours.
+        InheritEmpBooking = Callcenterfunction
     }
 
     // The setting groups by name (the GroupCode of 070's Setting rows), as 055's frmToday asks for its group.
