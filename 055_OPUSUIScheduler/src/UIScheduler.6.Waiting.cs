@@ -1,6 +1,6 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.6.cs; each member with its first error:
-//   internal bool DeleteBooking(System.Windows.Forms.Form parentForm, Booking booking, DataSet  --  CS0117: 'BookingDataSelection' does not contain a definition for 'TREATMENT'
+//   internal bool DeleteBooking(System.Windows.Forms.Form parentForm, Booking booking, DataSet  --  CS0117: 'Permission' does not contain a definition for 'DELETE' (with BookingDataSelection.CUSTOMER/JOURNAL, eBookingStatus.BOOKING_OK/BOOKING_CANCELLED, PlannerSettings.DELETE_BOOKING_CROSS_EMPLOYEES, eBookingCode, eHandleSMSReminder, eWatchList.WAITING_RESURVEYQUESTION_CLINICCANCELLED of another version; frmCancelBooking stands nowhere)
 //   internal bool DeleteWorkingHour(System.Windows.Forms.Form parentForm, TimeSlots workingHou  --  CS0117: 'WorkPeriodDataSelection' does not contain a definition for 'WORKPERIOD'
 using System;
 using System.Collections.Generic;
