@@ -1,11 +1,13 @@
 // Members of frmTVR2008 that wait, moved unchanged out of the pieces that build (each marked with its piece and first
-// error); left out of the build. They wait for: the UISeTVR2008 Tanden members (ValidateRequest_V2..V8,
-// TandenSaveClaimRequest_V3/_V4, TandenSubmitAndSaveClaimRequest_V4/_V8, TandenPreAssessmentClaimRequest_V4/_V6/_V7,
-// ProcessClaimResponses_*, TandenGetMessage_V5) in the left-out .Tanden.Waits pieces; 007's compensation sum
-// (_objService.GetDentalCompensationSumTVR2008: IClassicService.Forms.cs and Service.Forms.vb are left out);
-// DentalWebService.CountPreviousClaims_V4; the SIO validation client (_sioValdationResponse), frmEditTVRNotes and
-// RefreshFKFileStatusInfo, which stand nowhere; or for members here. Members marked "written" are frmTVR2008.Written.cs's
-// handlers of the designer's buttons, which dispatch to waiting members.
+// error); left out of the build. Re-tried (s6-b5) with this file and its wiring built in: none of the 60 compiles yet.
+// They wait for: the UISeTVR2008 Tanden members in the left-out .Tanden.Waits pieces (ValidateRequest_V2..V8,
+// TandenSaveClaimRequest_V3/_V4, TandenSubmitAndSaveClaimRequest_V4/_V8, TandenPreAssessmentClaimRequest_V4/_V6/_V7);
+// ProcessClaimResponses_V2 and the request-id form of ProcessClaimResponses_V3 (TandenGetMessageAndProcessClaimResponses);
+// the field _objService, which stands nowhere in frmTVR2008 (007's IClassicService.GetDentalCompensationSumTVR2008 builds
+// now, in 022 IClassicService.Screens.cs and 007 Service.vb), so CalculateTotalHighCostAmount/CalculateEstimatedAmount
+// and every save/submit path behind them; DentalWebService.CountPreviousClaims_V4; the SIO validation client
+// (_sioValdationResponse), frmEditTVRNotes and RefreshFKFileStatusInfo, which stand nowhere; or for members here.
+// Members marked "written" are frmTVR2008.Written.cs's handlers of the designer's buttons, which dispatch to waiting members.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -3320,7 +3322,7 @@ namespace OPUS.UI.Dental
             return false;
         }
 
-        // from frmTVR2008.Written.cs: written; SubmitClaim_V2..V8 wait (CalculateEstimatedAmount: _objService, 007's IClassicService.GetDentalCompensationSumTVR2008 waits in IClassicService.Forms.cs; UISeTVR2008.TandenSubmitAndSaveClaimRequest_V4/_V8 wait)
+        // from frmTVR2008.Written.cs: written; SubmitClaim_V2..V8 wait (CalculateEstimatedAmount: _objService stands nowhere in frmTVR2008; UISeTVR2008.TandenSubmitAndSaveClaimRequest_V4/_V8 wait)
         private void btnSubmitClaim_Click(object sender, EventArgs e)
         {
             frmSynchronousStatusInfo frm = new frmSynchronousStatusInfo(1);
