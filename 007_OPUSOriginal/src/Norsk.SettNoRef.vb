@@ -108,160 +108,25 @@ Partial Module Norsk
         End If
     End Function
 
+    ' The same rule as SettNoRef15 (the year changed no type).
     Public Function SettNoRef16(ByVal RefType As OpusNRefType15, ByVal Hon As Double, ByVal OffHon As Double,
     ByVal OffRef As Double, Optional ByVal Prosent As OpusNRefusion = OpusNRefusion.Ref0,
     Optional ByVal PasProsent As Integer = 0) As Double
-        Dim RefUtbetalt As Double
-        Dim Pst As Double
-        Dim str As String
-        If Hon > 0 Then
-            If OffRef > Hon Then
-                RefUtbetalt = Hon / OffRef
-                OffHon = Hon
-            ElseIf OffHon > Hon Then
-                RefUtbetalt = 1
-                OffHon = Hon
-            Else
-                RefUtbetalt = 1
-            End If
-
-            Pst = SettRefProsent(Prosent)
-
-            Select Case RefType
-                Case OpusNRefType15.Ingen
-                    SettNoRef16 = 0
-                Case OpusNRefType15.PerioA, OpusNRefType15.SAMK, OpusNRefType15.Attrisjon, OpusNRefType15.Hypo, OpusNRefType15.Allergi,
-                OpusNRefType15.TannskadeA, OpusNRefType15.RøntgenLege
-                    SettNoRef16 = OffRef * RefUtbetalt
-                Case OpusNRefType15.BittF
-                    If PasProsent = 100 Then
-                        SettNoRef16 = OffHon * PasProsent / 100
-                    Else
-                        SettNoRef16 = OffRef * Pst / 100
-                    End If
-                Case OpusNRefType15.PerioB
-                    SettNoRef16 = OffRef * RefUtbetalt
-                Case OpusNRefType15.LKGSpalte, OpusNRefType15.TannskadeB, OpusNRefType15.MEvne, OpusNRefType15.ErklYrkesskade
-                    SettNoRef16 = OffHon * Pst / 100
-                Case OpusNRefType15.sMT, OpusNRefType15.TUF, OpusNRefType15.Kreft, OpusNRefType15.IB
-                    SettNoRef16 = OffHon * Pst / 100
-                Case OpusNRefType15.TUFKjort
-                    SettNoRef16 = OffHon * 75 / 100
-                Case OpusNRefType15.YrkesSkade, OpusNRefType15.Krigspensjon, OpusNRefType15.Bitt, OpusNRefType15.Tanntap
-                    SettNoRef16 = OffHon * Pst / 100
-                Case Else
-                    SettNoRef16 = 0
-            End Select
-        End If
-
-        str = SettNoRef16
-        If InStr(str, ",", vbTextCompare) > 0 Then
-            SettNoRef16 = Split(str, ",")(0)
-        End If
+        Return SettNoRef15(RefType, Hon, OffHon, OffRef, Prosent, PasProsent)
     End Function
 
+    ' The same rule as SettNoRef15 (the year changed no type).
     Public Function SettNoRef17(ByVal RefType As OpusNRefType15, ByVal Hon As Double, ByVal OffHon As Double,
     ByVal OffRef As Double, Optional ByVal Prosent As OpusNRefusion = OpusNRefusion.Ref0,
     Optional ByVal PasProsent As Integer = 0) As Double
-        Dim RefUtbetalt As Double
-        Dim Pst As Double
-        Dim str As String
-        If Hon > 0 Then
-            If OffRef > Hon Then
-                RefUtbetalt = Hon / OffRef
-                OffHon = Hon
-            ElseIf OffHon > Hon Then
-                RefUtbetalt = 1
-                OffHon = Hon
-            Else
-                RefUtbetalt = 1
-            End If
-
-            Pst = SettRefProsent(Prosent)
-
-            Select Case RefType
-                Case OpusNRefType15.Ingen
-                    SettNoRef17 = 0
-                Case OpusNRefType15.PerioA, OpusNRefType15.SAMK, OpusNRefType15.Attrisjon, OpusNRefType15.Hypo, OpusNRefType15.Allergi,
-                OpusNRefType15.TannskadeA, OpusNRefType15.RøntgenLege
-                    SettNoRef17 = OffRef * RefUtbetalt
-                Case OpusNRefType15.BittF
-                    If PasProsent = 100 Then
-                        SettNoRef17 = OffHon * PasProsent / 100
-                    Else
-                        SettNoRef17 = OffRef * Pst / 100
-                    End If
-                Case OpusNRefType15.PerioB
-                    SettNoRef17 = OffRef * RefUtbetalt
-                Case OpusNRefType15.LKGSpalte, OpusNRefType15.TannskadeB, OpusNRefType15.MEvne, OpusNRefType15.ErklYrkesskade
-                    SettNoRef17 = OffHon * Pst / 100
-                Case OpusNRefType15.sMT, OpusNRefType15.TUF, OpusNRefType15.Kreft, OpusNRefType15.IB
-                    SettNoRef17 = OffHon * Pst / 100
-                Case OpusNRefType15.TUFKjort
-                    SettNoRef17 = OffHon * 75 / 100
-                Case OpusNRefType15.YrkesSkade, OpusNRefType15.Krigspensjon, OpusNRefType15.Bitt, OpusNRefType15.Tanntap
-                    SettNoRef17 = OffHon * Pst / 100
-                Case Else
-                    SettNoRef17 = 0
-            End Select
-        End If
-
-        str = SettNoRef17
-        If InStr(str, ",", vbTextCompare) > 0 Then
-            SettNoRef17 = Split(str, ",")(0)
-        End If
+        Return SettNoRef15(RefType, Hon, OffHon, OffRef, Prosent, PasProsent)
     End Function
 
+    ' The same rule as SettNoRef15 (the year changed no type).
     Public Function SettNoRef18(ByVal RefType As OpusNRefType15, ByVal Hon As Double, ByVal OffHon As Double,
     ByVal OffRef As Double, Optional ByVal Prosent As OpusNRefusion = OpusNRefusion.Ref0,
     Optional ByVal PasProsent As Integer = 0) As Double
-        Dim RefUtbetalt As Double
-        Dim Pst As Double
-        Dim str As String
-        If Hon > 0 Then
-            If OffRef > Hon Then
-                RefUtbetalt = Hon / OffRef
-                OffHon = Hon
-            ElseIf OffHon > Hon Then
-                RefUtbetalt = 1
-                OffHon = Hon
-            Else
-                RefUtbetalt = 1
-            End If
-
-            Pst = SettRefProsent(Prosent)
-
-            Select Case RefType
-                Case OpusNRefType15.Ingen
-                    SettNoRef18 = 0
-                Case OpusNRefType15.PerioA, OpusNRefType15.SAMK, OpusNRefType15.Attrisjon, OpusNRefType15.Hypo, OpusNRefType15.Allergi,
-                OpusNRefType15.TannskadeA, OpusNRefType15.RøntgenLege
-                    SettNoRef18 = OffRef * RefUtbetalt
-                Case OpusNRefType15.BittF
-                    If PasProsent = 100 Then
-                        SettNoRef18 = OffHon * PasProsent / 100
-                    Else
-                        SettNoRef18 = OffRef * Pst / 100
-                    End If
-                Case OpusNRefType15.PerioB
-                    SettNoRef18 = OffRef * RefUtbetalt
-                Case OpusNRefType15.LKGSpalte, OpusNRefType15.TannskadeB, OpusNRefType15.MEvne, OpusNRefType15.ErklYrkesskade
-                    SettNoRef18 = OffHon * Pst / 100
-                Case OpusNRefType15.sMT, OpusNRefType15.TUF, OpusNRefType15.Kreft, OpusNRefType15.IB
-                    SettNoRef18 = OffHon * Pst / 100
-                Case OpusNRefType15.TUFKjort
-                    SettNoRef18 = OffHon * 75 / 100
-                Case OpusNRefType15.YrkesSkade, OpusNRefType15.Krigspensjon, OpusNRefType15.Bitt, OpusNRefType15.Tanntap
-                    SettNoRef18 = OffHon * Pst / 100
-                Case Else
-                    SettNoRef18 = 0
-            End Select
-        End If
-
-        str = SettNoRef18
-        If InStr(str, ",", vbTextCompare) > 0 Then
-            SettNoRef18 = Split(str, ",")(0)
-        End If
+        Return SettNoRef15(RefType, Hon, OffHon, OffRef, Prosent, PasProsent)
     End Function
 
     Public Function SettNoRef19(ByVal RefType As OpusNRefType19, ByVal Hon As Double, ByVal OffHon As Double,
@@ -316,264 +181,39 @@ Partial Module Norsk
         End If
     End Function
 
+    ' The same rule as SettNoRef19 (the year changed no type).
     Public Function SettNoRef20(ByVal RefType As OpusNRefType19, ByVal Hon As Double, ByVal OffHon As Double,
     ByVal OffRef As Double, Optional ByVal Prosent As OpusNRefusion = OpusNRefusion.Ref0,
     Optional ByVal PasProsent As Integer = 0) As Double
-        Dim RefUtbetalt As Double
-        Dim Pst As Double
-        Dim str As String
-        If Hon > 0 Then
-            If OffRef > Hon Then
-                RefUtbetalt = Hon / OffRef
-                OffHon = Hon
-            ElseIf OffHon > Hon Then
-                RefUtbetalt = 1
-                OffHon = Hon
-            Else
-                RefUtbetalt = 1
-            End If
-
-            Pst = SettRefProsent(Prosent)
-
-            Select Case RefType
-                Case OpusNRefType19.Ingen
-                    SettNoRef20 = 0
-                Case OpusNRefType19.PerioA, OpusNRefType19.SAMK, OpusNRefType19.Attrisjon, OpusNRefType19.Hypo, OpusNRefType19.Allergi,
-                OpusNRefType19.TannskadeA, OpusNRefType19.RøntgenLege
-                    SettNoRef20 = OffRef * RefUtbetalt
-                Case OpusNRefType19.BittF
-                    If PasProsent = 100 Then
-                        SettNoRef20 = OffHon * PasProsent / 100
-                    Else
-                        SettNoRef20 = OffRef * Pst / 100
-                    End If
-                Case OpusNRefType19.PerioB
-                    SettNoRef20 = OffRef * RefUtbetalt
-                Case OpusNRefType19.LKGSpalte, OpusNRefType19.TannskadeB, OpusNRefType19.MEvne, OpusNRefType19.ErklYrkesskade
-                    SettNoRef20 = OffHon * Pst / 100
-                Case OpusNRefType19.sMT, OpusNRefType19.TUF, OpusNRefType19.Kreft, OpusNRefType19.IB
-                    SettNoRef20 = OffHon * Pst / 100
-                Case OpusNRefType19.TUFKjort
-                    SettNoRef20 = OffHon * 75 / 100
-                Case OpusNRefType19.YrkesSkade, OpusNRefType19.Krigspensjon, OpusNRefType19.Bitt, OpusNRefType19.Tanntap
-                    SettNoRef20 = OffHon * Pst / 100
-                Case Else
-                    SettNoRef20 = 0
-            End Select
-        End If
-
-        str = SettNoRef20
-        If InStr(str, ",", vbTextCompare) > 0 Then
-            SettNoRef20 = Split(str, ",")(0)
-        End If
+        Return SettNoRef19(RefType, Hon, OffHon, OffRef, Prosent, PasProsent)
     End Function
 
+    ' The same rule as SettNoRef19 (the year changed no type).
     Public Function SettNoRef21(ByVal RefType As OpusNRefType19, ByVal Hon As Double, ByVal OffHon As Double,
     ByVal OffRef As Double, Optional ByVal Prosent As OpusNRefusion = OpusNRefusion.Ref0,
     Optional ByVal PasProsent As Integer = 0) As Double
-        Dim RefUtbetalt As Double
-        Dim Pst As Double
-        Dim str As String
-        If Hon > 0 Then
-            If OffRef > Hon Then
-                RefUtbetalt = Hon / OffRef
-                OffHon = Hon
-            ElseIf OffHon > Hon Then
-                RefUtbetalt = 1
-                OffHon = Hon
-            Else
-                RefUtbetalt = 1
-            End If
-
-            Pst = SettRefProsent(Prosent)
-
-            Select Case RefType
-                Case OpusNRefType19.Ingen
-                    SettNoRef21 = 0
-                Case OpusNRefType19.PerioA, OpusNRefType19.SAMK, OpusNRefType19.Attrisjon, OpusNRefType19.Hypo, OpusNRefType19.Allergi,
-                OpusNRefType19.TannskadeA, OpusNRefType19.RøntgenLege
-                    SettNoRef21 = OffRef * RefUtbetalt
-                Case OpusNRefType19.BittF
-                    If PasProsent = 100 Then
-                        SettNoRef21 = OffHon * PasProsent / 100
-                    Else
-                        SettNoRef21 = OffRef * Pst / 100
-                    End If
-                Case OpusNRefType19.PerioB
-                    SettNoRef21 = OffRef * RefUtbetalt
-                Case OpusNRefType19.LKGSpalte, OpusNRefType19.TannskadeB, OpusNRefType19.MEvne, OpusNRefType19.ErklYrkesskade
-                    SettNoRef21 = OffHon * Pst / 100
-                Case OpusNRefType19.sMT, OpusNRefType19.TUF, OpusNRefType19.Kreft, OpusNRefType19.IB
-                    SettNoRef21 = OffHon * Pst / 100
-                Case OpusNRefType19.TUFKjort
-                    SettNoRef21 = OffHon * 75 / 100
-                Case OpusNRefType19.YrkesSkade, OpusNRefType19.Krigspensjon, OpusNRefType19.Bitt, OpusNRefType19.Tanntap
-                    SettNoRef21 = OffHon * Pst / 100
-                Case Else
-                    SettNoRef21 = 0
-            End Select
-        End If
-
-        str = SettNoRef21
-        If InStr(str, ",", vbTextCompare) > 0 Then
-            SettNoRef21 = Split(str, ",")(0)
-        End If
+        Return SettNoRef19(RefType, Hon, OffHon, OffRef, Prosent, PasProsent)
     End Function
 
+    ' The same rule as SettNoRef19 (the year changed no type).
     Public Function SettNoRef22(ByVal RefType As OpusNRefType19, ByVal Hon As Double, ByVal OffHon As Double,
     ByVal OffRef As Double, Optional ByVal Prosent As OpusNRefusion = OpusNRefusion.Ref0,
     Optional ByVal PasProsent As Integer = 0) As Double
-        Dim RefUtbetalt As Double
-        Dim Pst As Double
-        Dim str As String
-        If Hon > 0 Then
-            If OffRef > Hon Then
-                RefUtbetalt = Hon / OffRef
-                OffHon = Hon
-            ElseIf OffHon > Hon Then
-                RefUtbetalt = 1
-                OffHon = Hon
-            Else
-                RefUtbetalt = 1
-            End If
-
-            Pst = SettRefProsent(Prosent)
-
-            Select Case RefType
-                Case OpusNRefType19.Ingen
-                    SettNoRef22 = 0
-                Case OpusNRefType19.PerioA, OpusNRefType19.SAMK, OpusNRefType19.Attrisjon, OpusNRefType19.Hypo, OpusNRefType19.Allergi,
-                OpusNRefType19.TannskadeA, OpusNRefType19.RøntgenLege
-                    SettNoRef22 = OffRef * RefUtbetalt
-                Case OpusNRefType19.BittF
-                    If PasProsent = 100 Then
-                        SettNoRef22 = OffHon * PasProsent / 100
-                    Else
-                        SettNoRef22 = OffRef * Pst / 100
-                    End If
-                Case OpusNRefType19.PerioB
-                    SettNoRef22 = OffRef * RefUtbetalt
-                Case OpusNRefType19.LKGSpalte, OpusNRefType19.TannskadeB, OpusNRefType19.MEvne, OpusNRefType19.ErklYrkesskade
-                    SettNoRef22 = OffHon * Pst / 100
-                Case OpusNRefType19.sMT, OpusNRefType19.TUF, OpusNRefType19.Kreft, OpusNRefType19.IB
-                    SettNoRef22 = OffHon * Pst / 100
-                Case OpusNRefType19.TUFKjort
-                    SettNoRef22 = OffHon * 75 / 100
-                Case OpusNRefType19.YrkesSkade, OpusNRefType19.Krigspensjon, OpusNRefType19.Bitt, OpusNRefType19.Tanntap
-                    SettNoRef22 = OffHon * Pst / 100
-                Case Else
-                    SettNoRef22 = 0
-            End Select
-        End If
-
-        str = SettNoRef22
-        If InStr(str, ",", vbTextCompare) > 0 Then
-            SettNoRef22 = Split(str, ",")(0)
-        End If
+        Return SettNoRef19(RefType, Hon, OffHon, OffRef, Prosent, PasProsent)
     End Function
 
+    ' The same rule as SettNoRef19 (the year changed no type).
     Public Function SettNoRef23(ByVal RefType As OpusNRefType19, ByVal Hon As Double, ByVal OffHon As Double,
     ByVal OffRef As Double, Optional ByVal Prosent As OpusNRefusion = OpusNRefusion.Ref0,
     Optional ByVal PasProsent As Integer = 0) As Double
-        Dim RefUtbetalt As Double
-        Dim Pst As Double
-        Dim str As String
-        If Hon > 0 Then
-            If OffRef > Hon Then
-                RefUtbetalt = Hon / OffRef
-                OffHon = Hon
-            ElseIf OffHon > Hon Then
-                RefUtbetalt = 1
-                OffHon = Hon
-            Else
-                RefUtbetalt = 1
-            End If
-
-            Pst = SettRefProsent(Prosent)
-
-            Select Case RefType
-                Case OpusNRefType19.Ingen
-                    SettNoRef23 = 0
-                Case OpusNRefType19.PerioA, OpusNRefType19.SAMK, OpusNRefType19.Attrisjon, OpusNRefType19.Hypo, OpusNRefType19.Allergi,
-                OpusNRefType19.TannskadeA, OpusNRefType19.RøntgenLege
-                    SettNoRef23 = OffRef * RefUtbetalt
-                Case OpusNRefType19.BittF
-                    If PasProsent = 100 Then
-                        SettNoRef23 = OffHon * PasProsent / 100
-                    Else
-                        SettNoRef23 = OffRef * Pst / 100
-                    End If
-                Case OpusNRefType19.PerioB
-                    SettNoRef23 = OffRef * RefUtbetalt
-                Case OpusNRefType19.LKGSpalte, OpusNRefType19.TannskadeB, OpusNRefType19.MEvne, OpusNRefType19.ErklYrkesskade
-                    SettNoRef23 = OffHon * Pst / 100
-                Case OpusNRefType19.sMT, OpusNRefType19.TUF, OpusNRefType19.Kreft, OpusNRefType19.IB
-                    SettNoRef23 = OffHon * Pst / 100
-                Case OpusNRefType19.TUFKjort
-                    SettNoRef23 = OffHon * 75 / 100
-                Case OpusNRefType19.YrkesSkade, OpusNRefType19.Krigspensjon, OpusNRefType19.Bitt, OpusNRefType19.Tanntap
-                    SettNoRef23 = OffHon * Pst / 100
-                Case Else
-                    SettNoRef23 = 0
-            End Select
-        End If
-
-        str = SettNoRef23
-        If InStr(str, ",", vbTextCompare) > 0 Then
-            SettNoRef23 = Split(str, ",")(0)
-        End If
+        Return SettNoRef19(RefType, Hon, OffHon, OffRef, Prosent, PasProsent)
     End Function
 
+    ' The same rule as SettNoRef19 (the year changed no type).
     Public Function SettNoRef24(ByVal RefType As OpusNRefType19, ByVal Hon As Double, ByVal OffHon As Double,
     ByVal OffRef As Double, Optional ByVal Prosent As OpusNRefusion = OpusNRefusion.Ref0,
     Optional ByVal PasProsent As Integer = 0) As Double
-        Dim RefUtbetalt As Double
-        Dim Pst As Double
-        Dim str As String
-        If Hon > 0 Then
-            If OffRef > Hon Then
-                RefUtbetalt = Hon / OffRef
-                OffHon = Hon
-            ElseIf OffHon > Hon Then
-                RefUtbetalt = 1
-                OffHon = Hon
-            Else
-                RefUtbetalt = 1
-            End If
-
-            Pst = SettRefProsent(Prosent)
-
-            Select Case RefType
-                Case OpusNRefType19.Ingen
-                    SettNoRef24 = 0
-                Case OpusNRefType19.PerioA, OpusNRefType19.SAMK, OpusNRefType19.Attrisjon, OpusNRefType19.Hypo, OpusNRefType19.Allergi,
-                OpusNRefType19.TannskadeA, OpusNRefType19.RøntgenLege
-                    SettNoRef24 = OffRef * RefUtbetalt
-                Case OpusNRefType19.BittF
-                    If PasProsent = 100 Then
-                        SettNoRef24 = OffHon * PasProsent / 100
-                    Else
-                        SettNoRef24 = OffRef * Pst / 100
-                    End If
-                Case OpusNRefType19.PerioB
-                    SettNoRef24 = OffRef * RefUtbetalt
-                Case OpusNRefType19.LKGSpalte, OpusNRefType19.TannskadeB, OpusNRefType19.MEvne, OpusNRefType19.ErklYrkesskade
-                    SettNoRef24 = OffHon * Pst / 100
-                Case OpusNRefType19.sMT, OpusNRefType19.TUF, OpusNRefType19.Kreft, OpusNRefType19.IB
-                    SettNoRef24 = OffHon * Pst / 100
-                Case OpusNRefType19.TUFKjort
-                    SettNoRef24 = OffHon * 75 / 100
-                Case OpusNRefType19.YrkesSkade, OpusNRefType19.Krigspensjon, OpusNRefType19.Bitt, OpusNRefType19.Tanntap
-                    SettNoRef24 = OffHon * Pst / 100
-                Case Else
-                    SettNoRef24 = 0
-            End Select
-        End If
-
-        str = SettNoRef24
-        If InStr(str, ",", vbTextCompare) > 0 Then
-            SettNoRef24 = Split(str, ",")(0)
-        End If
+        Return SettNoRef19(RefType, Hon, OffHon, OffRef, Prosent, PasProsent)
     End Function
 
     Public Function SettNoRef25(ByVal RefType As OpusNRefType25, ByVal Hon As Double, ByVal OffHon As Double,
