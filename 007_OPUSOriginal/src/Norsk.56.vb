@@ -114,6 +114,9 @@ Partial Public Module Norsk
         RøntgenLege = 26
         TUFKjort = 27
         Tanntap = 29
+        ' new: the IS2013 coverage list (FillcboNODekning) ends with this member, shown with NoRefTypeLangTekst13, whose only
+        ' text past the named members is 28 (the 2013 set's US75år, "Undersøkelse fra fylte 75 år"); 28 is free here.
+        Jegeriskole = 28
     End Enum
 
     Public Enum OpusNRefType15

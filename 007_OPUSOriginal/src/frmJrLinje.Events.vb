@@ -76,7 +76,9 @@ Partial Public Class frmJrLinje
         If Not bStartup Then PrisNoIgjen()
     End Sub
 
-    Private Sub SvPrisVilkaar_Changed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chk65.CheckStateChanged, chkAb.CheckStateChanged, chkBarn.CheckStateChanged, chkFK100.CheckStateChanged, chkPar9.CheckStateChanged, chkPasient100.CheckStateChanged, chkTVR99.CheckStateChanged, chk99.CheckStateChanged
+    ' s7-E: the MouseUp of six of these boxes (no code for it stands anywhere) joins the same repricing: a click of the
+    ' user's prices the line as the box's change does.
+    Private Sub SvPrisVilkaar_Changed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chk65.CheckStateChanged, chkAb.CheckStateChanged, chkBarn.CheckStateChanged, chkFK100.CheckStateChanged, chkPar9.CheckStateChanged, chkPasient100.CheckStateChanged, chkTVR99.CheckStateChanged, chk99.CheckStateChanged, chk65.MouseUp, chkAb.MouseUp, chkBarn.MouseUp, chkFK100.MouseUp, chkPar9.MouseUp, chkPasient100.MouseUp
         If bFormLoaded = False Then Exit Sub
         SettPriser()
     End Sub
@@ -85,6 +87,44 @@ Partial Public Class frmJrLinje
     Private Sub cboTimeDeb_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboTimeDeb.SelectedIndexChanged
         If bFormLoaded = False Then Exit Sub
         SettDeb()
+    End Sub
+
+    ' s7-E: the treatment time from the patient's bookings (frmJrBehTid, built by name), as the same button of
+    ' frmNoEndreRefusjon (a copy of this editor) asks for it; the coverage type is the chosen cboDekning item's.
+    Private Sub cmdFinnBehTid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFinnBehTid.Click
+        Try
+            GLBDate = Now
+            Dim frm As New frmJrBehTid()
+            frm.InsuranceSystem = InsuranceSystem
+            frm.GrpMain = GrpMain
+            If cboDekning.SelectedIndex > -1 Then frm.Dekningstype = VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
+            frm.ShowDialog()
+            If GLBDate > Date.FromOADate(0) Then
+                CType(dtpBehDato, System.Windows.Forms.DateTimePicker).Value = CDate(VB6.Format(GLBDate, "yyyy-mm-dd"))
+                Call FillcboTime(cboBehTime, 5, GLBDate)
+            End If
+            GLBDate = Date.FromOADate(0)
+        Catch ex As Exception
+            Call ErrMod.VisErr(Me, ex, "frmJrLinje.cmdFinnBehTid_Click")
+        End Try
+    End Sub
+
+    ' s7-E: marking the line as already invoiced asks first and then for the day's code, as the same box of frmBel does.
+    Private Sub chkFakturerad_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFakturerad.CheckStateChanged
+        Try
+            If chkFakturerad.CheckState = System.Windows.Forms.CheckState.Checked Then
+                If UserMessage.ShowQuestion(Me, LoadResString(2971)) = System.Windows.Forms.DialogResult.No Then
+                    chkFakturerad.CheckState = System.Windows.Forms.CheckState.Unchecked
+                Else
+                    If Val(InputBox(LoadResString(2486) & vbLf & vbLf & LoadResString(2487) & CStr(Val(pubCID) * 2))) <> CDbl(Val(pubCID) * 2 * DateValue(VB6.Format(Now, "Short Date")).ToOADate) Then
+                        UserMessage.ShowError(Me, LoadResString(2492))
+                        chkFakturerad.CheckState = System.Windows.Forms.CheckState.Unchecked
+                    End If
+                End If
+            End If
+        Catch exc As Exception
+            ErrMod.VisErr(Me, exc, "frmJrLinje.chkFakturerad_CheckStateChanged")
+        End Try
     End Sub
 
 End Class

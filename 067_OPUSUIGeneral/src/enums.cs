@@ -62,7 +62,9 @@ namespace OPUS.UI.General
 		// frmRptFDoctorCert2's designer; likewise General.
 		LongString = General,
 		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
-		Control = General
+		Control = General,
+		// new (s7-E): 007's frmJrBehTid designer; likewise General.
+		TextBlankNull = General
 	}
 
 	/// <summary>

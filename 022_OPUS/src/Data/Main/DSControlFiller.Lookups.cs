@@ -130,6 +130,16 @@ namespace OPUS.Data.Main
             return row == null || row.IsNull("EmployeeLicenseID") ? 0 : row.EmployeeLicenseID;
         }
 
+        /// <summary>
+        /// The number of the employee as the list holds it ("0023"; 007 frmJrBehTid's booking list, 055's tooltips), the
+        /// inverse of GetEmployeeIDByEmployeeNo; an empty string when unknown or not set.
+        /// </summary>
+        public string GetEmployeeNoByActorID(int actorID)
+        {
+            EmployeeRow row = Employee.FindByActorID(actorID);
+            return row == null || row.IsNull("EmployeeNo") ? string.Empty : row.EmployeeNo;
+        }
+
         public partial class EmployeeDataTable
         {
             public EmployeeRow FindByActorID(int actorID)
