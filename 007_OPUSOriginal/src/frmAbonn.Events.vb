@@ -273,4 +273,27 @@ Partial Friend Class frmAbonn
         If id > 0 Then modAReports.PrintAb(id)
     End Sub
 
+    ' s7-E: the image buttons beside the two lists export the list of their tab to Excel, as the image button beside
+    ' frmTannlegevakt's list does (TDBExportExcel).
+    Private Sub img_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles img.Click
+        If img.GetIndex(eventSender) = 0 Then TDBExportExcel(TDBGridPas) Else TDBExportExcel(TDBGridJr)
+    End Sub
+
+    ' s7-E: the tabs follow the window's size (the designer anchors nothing): the lists grow with them and the buttons
+    ' under the search list keep their place at its bottom right, as frmTannlegevakt's and frmHenvList's Resize do.
+    Private Sub frmAbonn_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
+        If Not bLoaded Or Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Then Exit Sub
+        SSTab.Width = Math.Max(Me.ClientSize.Width - 2 * SSTab.Left, 300)
+        SSTab.Height = Math.Max(Me.ClientSize.Height - SSTab.Top - 9, 200)
+        ' the designer's page is 757 x 354
+        Dim dw As Integer = SSTab.DisplayRectangle.Width - 757
+        Dim dh As Integer = SSTab.DisplayRectangle.Height - 354
+        TDBGridPas.Size = New System.Drawing.Size(739 + dw, 306 + dh)
+        TDBGridJr.Size = New System.Drawing.Size(737 + dw, 212 + dh)
+        _img_0.Location = New System.Drawing.Point(616 + dw, 322 + dh)
+        _cmdPrint_0.Location = New System.Drawing.Point(646 + dw, 322 + dh)
+        cmdFaktur.Location = New System.Drawing.Point(676 + dw, 322 + dh)
+        chkSSN.Location = New System.Drawing.Point(490 + dw, 326 + dh)
+    End Sub
+
 End Class

@@ -349,5 +349,182 @@ Partial Public Class frmJrLinje
 
 #End Region
 
+
+	Private Sub ShowJaw()
+		' du er tvunget til ˆ velge kjeve hvis du velger behandling for sˆyle, rot, krone, 
+		' murekoste eller kirurgi
+		' Hvis man har valgt sˆyle, rot eller Kirurgi skal det bare tillegges kr. 400,-,
+		' hvis det er tillagt en sˆyle eller rot p† samme kjeve. Hvis det er i underkjeven 
+		' tillegges det kr. 200,- (for hver sˆyle og rot). Denne funksjonaliteten settes i 
+		' settTekst/settAvliste
+
+		Dim bSyle As Boolean
+		Dim bRot As Boolean
+		Dim i As Short
+		Dim j As Short
+		Dim s As String
+		Dim kj As Short
+
+		Try
+
+			bMustEnterJaw = False
+			Select Case UpgradeSupport.OpusLang
+				Case UsedLanguage.InsuranceNo
+					lblJaw.Visible = False
+					cboJaw.Visible = False
+					cboJaw.Enabled = False
+				Case UsedLanguage.Norwegian
+					If _insuranceSystem = 200807 Then
+						Select Case GrpCode
+							Case 26200, 27000, 28100
+								lblJaw.Visible = True
+								cboJaw.Visible = True
+								cboJaw.Enabled = True
+								chkAmountOnlyOnce.Visible = True
+								chkAmountOnlyOnce.Text = UpgradeSupport.LoadResString(4131)
+							Case 26400
+								chkAmountOnlyOnce.Visible = True
+								chkAmountOnlyOnce.Text = UpgradeSupport.LoadResString(4130)
+
+							Case 29100
+
+								lblJaw.Visible = True
+								cboJaw.Visible = True
+								cboJaw.Enabled = True
+
+						End Select
+
+						If GrpCode >= 29200 And GrpCode < 29400 Then
+							lblJaw.Visible = True
+							cboJaw.Visible = True
+							cboJaw.Enabled = True
+						End If
+
+						If cboJaw.Visible = True Then
+							' For the 200807 system, the entry with item data 0 is preselected.
+							For i = 0 To cboJaw.Items.Count - 1
+								If GetItemData(cboJaw, i) = 0 Then
+									cboJaw.SelectedIndex = i
+									Exit For
+								End If
+							Next
+						End If
+					Else
+						Select Case Val(TakstVerdiL.Text)
+							Case 71 To 76, 84 To 85, 89, 881 To 887, 33 To 35
+								bMustEnterJaw = True
+								lblJaw.Visible = True
+								cboJaw.Visible = True
+								For i = 0 To cboTn.Items.Count - 1
+									' The tooth number is the text before the first space of the
+									' display name.
+									j = CShort(InStr(1, (CType(cboTn.Items.Item(i), comboItemMarkedTeeth)).Displayedname, " ", CompareMethod.Text))
+									s = Mid((CType(cboTn.Items.Item(i), comboItemMarkedTeeth)).Displayedname, 1, j - 1)
+									' These are string comparisons. They match numeric ranges only
+									' because the tooth numbers have two digits.
+									If (s >= CStr(11) And s <= CStr(28)) Or (s >= CStr(51) And s <= CStr(55)) Or (s >= CStr(61) And s <= CStr(65)) Then
+										bSyle = True
+									ElseIf (s >= CStr(31) And s <= CStr(48)) Or (s >= CStr(71) And s <= CStr(75)) Or (s >= CStr(81) And s <= CStr(85)) Then
+										bRot = True
+									End If
+								Next
+								' The jaw entry picked by item data is 3 when both groups of teeth
+								' occur, 1 or 2 when only one group does, and 0 otherwise.
+								If bSyle = True And bRot = True Then
+									kj = 3
+								ElseIf bSyle = True Then
+									kj = 1
+								ElseIf bRot = True Then
+									kj = 2
+								Else
+									kj = 0
+								End If
+
+								For i = 0 To cboJaw.Items.Count - 1
+									If GetItemData(cboJaw, i) = kj Then
+										cboJaw.SelectedIndex = i
+										Exit For
+									End If
+								Next
+							Case Else
+								lblJaw.Visible = False
+								cboJaw.Visible = False
+						End Select
+
+						If cboJaw.Visible = True Then
+							If cboTn.Visible = False Then
+								chkAmountOnlyOnce.Text = UpgradeSupport.LoadResString(4131)
+								chkAmountOnlyOnce.Visible = True
+								cboJaw.Enabled = True
+							Else
+								' When the tooth entry matching resource 322 is selected, the jaw
+								' stays editable. Any other tooth locks the jaw.
+								If (CType(cboTn.Items.Item(cboTn.SelectedIndex), comboItemMarkedTeeth)).Displayedname = UpgradeSupport.LoadResString(322) Then
+									chkAmountOnlyOnce.Text = UpgradeSupport.LoadResString(4131)
+									chkAmountOnlyOnce.Visible = True
+									cboJaw.Enabled = True
+								Else
+									chkAmountOnlyOnce.Text = UpgradeSupport.LoadResString(4130)
+									chkAmountOnlyOnce.Visible = True
+									cboJaw.Enabled = False
+								End If
+							End If
+						Else
+							If cboTn.Visible = False Then
+								chkAmountOnlyOnce.Visible = False
+								cboJaw.Enabled = False
+							Else
+								If (CType(cboTn.Items.Item(cboTn.SelectedIndex), comboItemMarkedTeeth)).Displayedname = UpgradeSupport.LoadResString(322) Then
+									chkAmountOnlyOnce.Visible = False
+									cboJaw.Enabled = False
+								Else
+									If GrpMain = "U" Or GrpMain = "P" Then
+										chkAmountOnlyOnce.Text = UpgradeSupport.LoadResString(4130)
+										chkAmountOnlyOnce.Visible = True
+										cboJaw.Enabled = False
+									End If
+								End If
+							End If
+						End If
+					End If
+
+				Case UsedLanguage.Swedish
+
+					If cboTn.Visible = False Then
+						chkAmountOnlyOnce.Visible = False
+						lblJaw.Visible = True
+						cboJaw.Visible = True
+						cboJaw.Enabled = True
+					Else
+						If (CType(cboTn.Items.Item(cboTn.SelectedIndex), comboItemMarkedTeeth)).Displayedname = UpgradeSupport.LoadResString(322) Then
+							chkAmountOnlyOnce.Visible = False
+							lblJaw.Visible = True
+							cboJaw.Visible = True
+							cboJaw.Enabled = True
+						Else
+							chkAmountOnlyOnce.Visible = True
+							lblJaw.Visible = False
+							cboJaw.Visible = False
+							cboJaw.Enabled = False
+						End If
+					End If
+
+				Case UsedLanguage.Finnish, UsedLanguage.SwedishFinland
+					If cboTn.Visible = False Then
+						chkAmountOnlyOnce.Visible = False
+					Else
+						If (CType(cboTn.Items.Item(cboTn.SelectedIndex), comboItemMarkedTeeth)).Displayedname = UpgradeSupport.LoadResString(322) Then
+							chkAmountOnlyOnce.Visible = False
+						Else
+							chkAmountOnlyOnce.Visible = True
+						End If
+					End If 'cboTn.Visible = False
+			End Select
+
+		Catch ex As Exception
+			VisErr(Me, ex, "frmJrLinje.ShowJaw")
+		End Try
+
+	End Sub
 End Class
 #End Region

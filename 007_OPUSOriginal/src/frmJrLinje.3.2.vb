@@ -44,4 +44,29 @@ Partial Public Class frmJrLinje
 
 
 
+
+    Public Sub ActivateForm()
+
+        ' The setup below runs only on the first activation. The reamer focus below runs on every
+        ' activation.
+        If Not Me.bLoaded Then
+            Me.bLoaded = True
+
+            ShowJaw()
+
+            ' The flag is True only while ClearSelection runs, so anything reading it can tell
+            ' this clearing apart from a change made by the user.
+            Me.IsLoadingNewTexts = True
+
+            Me.dgvTreatments.ClearSelection()
+
+            Me.IsLoadingNewTexts = False
+
+        End If
+
+        If Me.GrpCode = 29400 Or Me.GrpCode = 28300 Or Me.GrpCode = 20450 Then
+            Me.tReamer0.Focus()
+        End If
+
+    End Sub
 End Class

@@ -127,4 +127,10 @@ Partial Public Class frmJrLinje
         End Try
     End Sub
 
+    ' s7-E: ActivateForm (frmJrLinje.3.2.vb; nothing else calls it) is the form's activation, as its first-time flag bLoaded
+    ' and the reamer focus "every time the form is activated" tell.
+    Private Sub frmJrLinje_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+        ActivateForm()
+    End Sub
+
 End Class

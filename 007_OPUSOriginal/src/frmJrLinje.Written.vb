@@ -28,9 +28,10 @@ Partial Public Class frmJrLinje
 
     ' ShowSpecialist, SetDebit, ShowInvoiced, ShowJaw, txtTandTeknik_TextChanged: Swedish-speaking Finland is Finland's
     ' index (ShowSpecialist's Kela insurance code and specialist rate). InsuranceNo (ShowJaw, dgvTreatments_Click and
-    ' _SelectionChanged) is not written: its callers set Norway's coverage lock under it, yet ShowJaw tells it from
-    ' Norwegian, so which index it is stands nowhere.
+    ' _SelectionChanged): its callers set Norway's coverage lock under it, yet ShowJaw tells it from Norwegian; the
+    ' RALLAVIK/Original copy of the same three members tests RallavikLang 0 in its place (s7-E), so it is index 0.
     Private Enum UsedLanguage As Short
+        InsuranceNo = 0
         Norwegian = 1
         Swedish = 2
         Finnish = 3

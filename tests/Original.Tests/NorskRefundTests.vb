@@ -16,4 +16,16 @@ Public Class NorskRefundTests
         Assert.Equal(0.0, Norsk.SettNoRef09(Norsk.OpusNRefType09.PerioA, 0, 500, 1000))
     End Sub
 
+    ' The coverage list of a Norwegian line (Norsk.FillcboNODekning, which frmJrLinje's load fills): under IS2013 it ends
+    ' with the examination from 75 years, the 2013 set's number 28, and opens on "Ingen".
+    <Fact>
+    Public Sub CoverageListOf2013EndsWithTheExaminationFrom75Years()
+        Dim cbo As New System.Windows.Forms.ComboBox()
+        Norsk.FillcboNODekning(cbo, Norsk.OpusNInsuranceSystem.IS2013)
+        Dim last As Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem = cbo.Items(cbo.Items.Count - 1)
+        Assert.Equal("Undersøkelse fra fylte 75 år", last.ItemString)
+        Assert.Equal(28, last.ItemData)
+        Assert.Equal("Ingen", cbo.Text)
+    End Sub
+
 End Class
