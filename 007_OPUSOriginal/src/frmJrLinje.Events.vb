@@ -66,6 +66,16 @@ Partial Public Class frmJrLinje
         PrisNoIgjen()
     End Sub
 
+    ' s7-E: the coverage (FillcboNODekning's refund types) is the refund type SettNoPriser prices by (m_lNoRefType, set
+    ' nowhere else; frmNoEndreRefusjon, a copy of this editor, takes it from the same combo), priced again as cboRef does.
+    ' The EEA coverage banner its RALLAVIK copy also shows (ApplyCoverageLock) waits with GetCoverageLock.
+    Private Sub cboDekning_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboDekning.SelectedIndexChanged
+        If cboDekning.SelectedIndex < 0 Then Exit Sub
+        m_lNoRefType = VB6.GetItemData(Me.cboDekning, Me.cboDekning.SelectedIndex)
+        If bStartup Then Exit Sub
+        PrisNoIgjen()
+    End Sub
+
     Private Sub chkFrikort_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFrikort.CheckStateChanged
         If bStartup Then Exit Sub
         If Me.chkFrikort.CheckState = System.Windows.Forms.CheckState.Unchecked And BNum(Me.lblRefTakstVerdi.Text) > 0 Then HentNoTrRef(Me.lblRefTakstVerdi.Text)
