@@ -3,7 +3,7 @@
 ' Norway's coverage lock under it, yet ShowJaw tells it from Norwegian), Norsk.OpusLanguage (SettTimepriser, Lagre),
 ' modIslandsk's SetRefundRateIs/SetRefundRateOrthoIs/SettRefundIs and PatientClassIs.Klasse2/3 (SettIsPriser, and through it
 ' optPriceType_CheckedChanged and tBel_TextChanged), modDansk.OpusDKSG/DKIsFreeRateNo and Data.DataRow (SettAvListe),
-' FillcboNODekning (Norsk.27.Gaps), FillcboIsDekning/FillcboIsRef/SelectItemInCboRefIs/PasHarFrikort/VisRegBehTid and 022 enum
+' FillcboNODekning (stands now, s7-E), FillcboIsDekning/FillcboIsRef/SelectItemInCboRefIs/PasHarFrikort/VisRegBehTid and 022 enum
 ' members (LoadForm), LagreNorsk/LagreFinsk/LagreIslandsk, frmDKDiagnostic and Journal.CalculateSVTVR (SaveData), the
 ' SaveData(ID, DefaultJaw:=...) signature (Lagre), the windows frm_KjeveOrt, frmEpicrisis, HenvNy, frmMotivation and 032's
 ' frmMessageBox, Patient/Customer members (CountySetting, CostCenter, HasDNumber ...), FKServiceVersion members, THStatBas,
@@ -20,6 +20,13 @@
 ' Patient.UpdatePatientSubscription (049 leaves it out), EmployeeType.STUDENT (022 holds STUDENT and Student, one name to VB),
 ' and through CheckMotivation/GetATBNumber/SkapaAb/CreateSeDentalCareContract on frmMotivation, FKServiceVersion.Version20/22,
 ' MajorApplicationType.Care and TandenSaveDentalCareContract. SettingType.Global_ and RdbString stand now (022).
+' s7-E: ShowJaw (back in .10, UsedLanguage.InsuranceNo written as the RALLAVIK copy's RallavikLang 0) and ActivateForm
+' (back in .3.2) stand again; Norsk.FillcboNODekning stands (Norsk.27.vb). LoadForm, tried again with SetTreatmentsDataGridView,
+' SetPermissions, SetCountyLists, PrepareForPermissions and HentData, gives 35 errors: VisRegBehTid (5), the 022 members above,
+' Patient.CountySetting/ConnectedToCounty (and ActiveCustomer as Patient), Permission.FileCreate/Changeproperty, Entity.
+' FTreatment_EditPrice/fTreatment_EditPrisliste/fTreatment_EditDiscount, JOURNAL1.IsCodeWithMaterial/FillcboISO3950Sites,
+' ShowMaterialCombos, PasHarFrikort and the Icelandic fillers. GetCoverageLock (ApplyCoverageLock, dgvTreatments_Click) waits
+' for Customer.HasDNumber (Patient's), NoPatientEeaDocumentAccessor and EeaDocument (stand nowhere in 007's reach).
 ' SettAvListe's Data.DataRow: in namespace OPUS.Original the containing namespace OPUS.Data is found before any import, so
 ' neither a file alias `Data = System.Data` (tried) nor a project one (same rule; it would reach every file) mends it: only
 ' the line itself naming System.Data.DataRow would.

@@ -1,7 +1,7 @@
 ' Members of frmNoEndreRefusjon moved unchanged out of its pieces (s4-forms2). They wait for the Norwegian price and refund
 ' members they call unqualified (SettNoPriser, VisNoTrRef, VelgNoTrRef): these stand only as frmJrLinje's own members (frmJrLinje.Waiting.vb,
 ' which waits for Norsk.SettNoRef14-26), no module holds them for both forms; and for VisFrikort/VisFrikort08-24, PasHarFrikort, VisData,
-' VisDirekte, VisRefCombo, VisBelopNavn, CheckInsurance, FillcboNODekning (Norsk.27.Gaps), frmJrBehTid, _editMode.Undefined and the
+' VisDirekte, VisRefCombo, VisBelopNavn, CheckInsurance, FillcboNODekning and frmJrBehTid (both stand now, s7-E), _editMode.Undefined and the
 ' Norsk enum members None/HTYPE, which stand nowhere in the build.
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility.VB6
