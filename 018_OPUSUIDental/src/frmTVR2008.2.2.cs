@@ -106,5 +106,147 @@ namespace OPUS.UI.Dental
         }
 
 
+
+        /// <summary>
+        /// Version 5 of the claim submission; the steps and stop conditions are the same as version
+        /// 2, with V5 calls and its own claimResponse4Type_V5 field.
+        /// </summary>
+        private void SubmitClaim_V5(ref frmSynchronousStatusInfo frm)
+        {
+            DialogResult dlgReturn = DialogResult.Cancel;
+            if (!_claim.HasClaim)
+                return;
+
+            if (!Check14DayRule()) return;
+
+            string personalNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+            int clinicId = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+            DateTime fromDate = DateTime.Now;
+
+            if (_claim.CreatedDate > DateTime.MinValue)
+            {
+                fromDate = _claim.CreatedDate;
+                if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+                    personalNo = _claim.FirstClaimRow["PatientID"].ToString();
+                if (_claim.ClinicID > 0)
+                    clinicId = _claim.ClinicID;
+            }
+
+            if (_opusGlb.DentalWebService.CountPreviousClaims_V5(clinicId, personalNo, fromDate, true) > 0)
+            {
+                UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan du kan fortsätta!");
+                return;
+            }
+
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+            if ((_claim.SeClaimMessageID <= 0))
+            {
+                _claim.SetAdded(true, false, true, true);
+                if (claimResponse4Type_V5 == null)
+                {
+                    decimal tmp = default(decimal);
+                    claimResponse4Type_V5 = GetEmptyResponseType_V5(CalculateEstimatedAmount(ref tmp));
+                }
+                SaveValidatedClaimRequest_V5(true, false);
+            }
+            if (_claim.SeClaimMessageID > 0)
+            {
+                frm.Show();
+                string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+                DataSet resultSet = _claim.dsTVR;
+                dlgReturn = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V5(orgNo, ref resultSet);
+                _claim.dsTVR = resultSet;
+                frm.Close();
+            }
+            if (dlgReturn == DialogResult.Yes)
+            {
+                UserMessage.ShowInformation(this, "Ersättningsbegäran är skickad till FK");
+                _opusGlb.AuditAddRecord(null, new OpusAuditEventArgs(_opusGlb.ActiveEmployee.ActorID, _opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveCustomer.ActorID, AuditTable.FunctionCall, 0, 0, AuditType.Unspecified, AuditEvent.OpusPrint_TVR_PatienID, AuditSeverity.Normal, "Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), false));
+            }
+            SetButtonsAndText();
+            _dialogResult = DialogResult.OK;
+
+        }
+
+        /// <summary>
+        /// Submits a reimbursement claim as message version 2. It stops without changing the result
+        /// if there is no claim, the 14-day check fails, or older unsent bills exist.
+        /// </summary>
+        private void SubmitClaim_V2(ref frmSynchronousStatusInfo frm)
+        {
+            DialogResult dlgReturn = DialogResult.Cancel;
+            if (!_claim.HasClaim)
+                return;
+
+            if (!Check14DayRule()) return;
+
+            string personalNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+            // ClinicNo must parse as an int or this throws; the stored claim's clinic may replace
+            // it below.
+            int clinicId = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+            // A new claim is checked for older unsent bills from now; a saved claim is checked
+            // from its own creation date, patient and clinic instead.
+            DateTime fromDate = DateTime.Now;
+
+            // CreatedDate above MinValue marks a claim that was loaded or saved before; a fresh
+            // claim keeps the active customer and clinic.
+            if (_claim.CreatedDate > DateTime.MinValue)
+            {
+                fromDate = _claim.CreatedDate;
+                // The stored patient is used only when the first claim row holds a non-empty
+                // value, so a blank value keeps the active customer's number.
+                if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+                    personalNo = _claim.FirstClaimRow["PatientID"].ToString();
+                if (_claim.ClinicID > 0)
+                    clinicId = _claim.ClinicID;
+            }
+
+            // Any unsent earlier bill for this patient and clinic blocks submission until those
+            // bills are sent first.
+            if (_opusGlb.DentalWebService.CountPreviousClaims_V2(clinicId, personalNo, fromDate, true) > 0)
+            {
+                UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan du kan fortsätta!");
+                return;
+            }
+
+            // Set before saving so the stored request carries the current last treatment date.
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+            if ((_claim.SeClaimMessageID <= 0))
+            {
+                // Only an unsaved claim (message ID zero or below) is marked as added and
+                // validated-saved before sending.
+                _claim.SetAdded(true, false, true, true);
+                // A missing response object is filled with an empty one built from the estimated
+                // amount, so the save has a response to store. One already present is kept.
+                if (claimResponse2Type == null)
+                {
+                    decimal tmp = default(decimal);
+                    claimResponse2Type = GetEmptyResponseType_V2(CalculateEstimatedAmount(ref tmp));
+                }
+                SaveValidatedClaimRequest_V2(true, false);
+            }
+            // Sent only when the save produced an ID; otherwise dlgReturn stays Cancel and neither
+            // the confirmation nor the audit entry follows.
+            if (_claim.SeClaimMessageID > 0)
+            {
+                frm.Show();
+                string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+                DataSet resultSet = _claim.dsTVR;
+                dlgReturn = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V2(orgNo, ref resultSet);
+                _claim.dsTVR = resultSet;
+                frm.Close();
+            }
+            // Only Yes from the send counts as success; that is the only path that writes the
+            // audit record for the active customer.
+            if (dlgReturn == DialogResult.Yes)
+            {
+                UserMessage.ShowInformation(this, "Ersättningsbegäran är skickad till FK");
+                _opusGlb.AuditAddRecord(null, new OpusAuditEventArgs(_opusGlb.ActiveEmployee.ActorID, _opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveCustomer.ActorID, AuditTable.FunctionCall, 0, 0, AuditType.Unspecified, AuditEvent.OpusPrint_TVR_PatienID, AuditSeverity.Normal, "Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), false));
+            }
+            // Buttons are refreshed and the result set to OK even when the send did not return
+            // Yes.
+            SetButtonsAndText();
+            _dialogResult = DialogResult.OK;
+        }
     }
 }

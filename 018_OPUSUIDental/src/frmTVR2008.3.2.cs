@@ -259,5 +259,180 @@ namespace OPUS.UI.Dental
 					fillFormData(_claim);
 			}
 		}
+
+		/// <summary>
+		/// Checks, saves if needed, then submits a version-6 claim. It returns early with no change
+		/// when there is no claim, when Check14DayRule fails, or when older unsent claims exist for
+		/// the patient.
+		/// </summary>
+		private void SubmitClaim_V6(ref frmSynchronousStatusInfo frm)
+		{
+			string msg;
+			DialogResult answer = DialogResult.Cancel;
+
+			if (!_claim.HasClaim) return;
+			if (!Check14DayRule()) return;
+
+			string ClaimPersNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveCustomer).DisplayedPersonalNo;
+			// ClinicNo must hold an integer string; int.Parse throws on an empty or non-numeric
+			// value before any check runs.
+			int clinicID = int.Parse(((OPUS.Data.Main.BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+            DateTime claimDate = DateTime.Now;
+			// A claim that already has a creation date keeps its stored date, patient number and
+			// clinic. An empty PatientID or a ClinicID of zero or less falls back to the active
+			// customer or business.
+			if (_claim.CreatedDate > DateTime.MinValue)
+			{
+				claimDate = _claim.CreatedDate;
+				if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+					ClaimPersNo = _claim.FirstClaimRow["PatientID"].ToString();
+				if (_claim.ClinicID > 0) clinicID = _claim.ClinicID;
+			}
+			// The count is asked for the clinic, patient and date of this claim, so a reopened
+			// claim is checked against its own creation date and stored patient, not today's date
+			// and the active customer. Any nonzero count stops the submit before anything is saved
+			// or sent.
+			if (_opusGlb.DentalWebService.CountPreviousClaims_V6(clinicID, ClaimPersNo, claimDate,true) > 0)
+			{// Nu måste man tom skriva ut sin egen tidigare
+				UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan." + "\n" + "Du måste skicka in dessa räkningar innan du kan fortsätta!");
+				return;
+			}
+            // Set before the save so the stored record carries the last treatment date.
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate(); 
+            // Make sure that we have at least synced the claim before submitting
+			if (_claim.SeClaimMessageID <= 0)
+			{
+				_claim.SetAdded(true,false,true,true);
+				// The save reads claimResponse4Type_V6, so an empty response is built from the
+				// estimated amount when none exists yet. The ATB value passed in starts at zero.
+				if (claimResponse4Type_V6 == null)
+				{
+                    decimal atb;
+                    atb = 0.0M;
+                    claimResponse4Type_V6 = GetEmptyResponseType_V6(CalculateEstimatedAmount(ref atb));
+				}
+				SaveValidatedClaimRequest_V6(true, false);
+			}
+			// Apply Claim if record saved
+			if (_claim.SeClaimMessageID > 0)
+			{
+				// The status window is shown only around the blocking call and closed right after
+				// it. An exception from the call leaves it open.
+				frm.Show();
+				string orgNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveBusiness).OrgNo;
+				DataSet dsTVR = _claim.dsTVR;
+				answer = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V6(orgNo, ref dsTVR);
+				_claim.dsTVR = dsTVR;
+				frm.Close();
+			}
+
+			// Notify user about results
+			if (answer == DialogResult.Yes) 
+			{
+				msg = "Ersättningsbegäran är skickad till FK";
+				OPUS.UI.General.UserMessage.ShowInformation(this, msg);
+
+				// Register the type of receipt being printed to the Audit Journal
+				OPUS.Global.OpusAuditEventArgs opusAudit = new OPUS.Global.OpusAuditEventArgs(
+					_opusGlb.ActiveEmployee.ActorID, 
+					_opusGlb.ActiveBusiness.ActorID, 
+					_opusGlb.ActiveCustomer.ActorID, 
+					AuditTable.Dental, 
+					0, 
+					0, 
+					AuditType.Print, 
+					AuditEvent.PrintClaim, 
+					AuditSeverity.Notice, 
+					"Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), 
+					false);
+				
+				_opusGlb.AuditAddRecord(null, opusAudit);
+			}
+
+			// These run on every path past the save, including a failed or cancelled send, so the
+			// buttons follow the claim's current state.
+			SetButtonsAndText();
+			_dialogResult = DialogResult.OK;
+		}
+
+		/// <summary>
+		/// Same flow as SubmitClaim_V6, using the version-7 count, response, save and submit calls.
+		/// </summary>
+		private void SubmitClaim_V7(ref frmSynchronousStatusInfo frm)
+		{
+			string msg;
+			DialogResult answer = DialogResult.Cancel;
+
+			if (!_claim.HasClaim) return;
+			if (!Check14DayRule()) return;
+
+			string ClaimPersNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveCustomer).DisplayedPersonalNo;
+			int clinicID = int.Parse(((OPUS.Data.Main.BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
+            DateTime claimDate = DateTime.Now;
+			if (_claim.CreatedDate > DateTime.MinValue)
+			{
+				claimDate = _claim.CreatedDate;
+				if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+					ClaimPersNo = _claim.FirstClaimRow["PatientID"].ToString();
+				if (_claim.ClinicID > 0) clinicID = _claim.ClinicID;
+			}
+			// Any earlier unsent version-7 claim for this clinic and patient blocks the submit.
+			if (_opusGlb.DentalWebService.CountPreviousClaims_V7(clinicID,ClaimPersNo, claimDate,true) > 0)
+			{
+				// Nu måste man tom skriva ut sin egen tidigare
+				UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan." + "\n" + "Du måste skicka in dessa räkningar innan du kan fortsätta!");
+				return;
+			}
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate(); 
+            // Make sure that we have at least synced the claim before submitting
+			if (_claim.SeClaimMessageID <= 0)
+			{
+				_claim.SetAdded(true,false,true,true);
+				// The version-7 save reads claimResponse5Type_V7, so it must not be null here.
+				if (claimResponse5Type_V7 == null)
+				{
+                    decimal atb;
+                    atb = 0.0M;
+                    claimResponse5Type_V7 = GetEmptyResponseType_V7(CalculateEstimatedAmount(ref atb));
+				}
+				SaveValidatedClaimRequest_V7(true, false);
+			}
+			// Apply Claim if record saved
+			if (_claim.SeClaimMessageID > 0)
+			{
+				frm.Show();
+				string orgNo = ((OPUS.Data.Main.MainActor)_opusGlb.ActiveBusiness).OrgNo;
+				DataSet dsTVR = _claim.dsTVR;
+				answer = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V7(orgNo, ref dsTVR);
+				_claim.dsTVR = dsTVR;
+				frm.Close();
+			}
+
+			// Notify user about results
+			if (answer == DialogResult.Yes) 
+			{
+				msg = "Ersättningsbegäran är skickad till FK";
+				OPUS.UI.General.UserMessage.ShowInformation(this ,msg);
+
+				// Register the type of receipt being printed to the Audit Journal
+				OPUS.Global.OpusAuditEventArgs opusAudit = new OPUS.Global.OpusAuditEventArgs(
+					_opusGlb.ActiveEmployee.ActorID, 
+					_opusGlb.ActiveBusiness.ActorID, 
+					_opusGlb.ActiveCustomer.ActorID, 
+					AuditTable.Dental, 
+					0, 
+					0, 
+					AuditType.Print, 
+					AuditEvent.PrintClaim, 
+					AuditSeverity.Notice, 
+					"Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), 
+					false);
+				
+				_opusGlb.AuditAddRecord(null, opusAudit);
+			}
+
+			SetButtonsAndText();
+			_dialogResult = DialogResult.OK;
+		}
 	}
 }

@@ -252,5 +252,260 @@ using OPUS.BusinessLogic.Helpers;
             cr.claimamount = amount;
             return cr;
         }
+
+        /// <summary>
+        /// For each reimbursement row that has a matching journal row, compensation is computed at
+        /// the running high cost, and only then is that row's reference price (FKHon2) added to it.
+        /// Each row therefore sees the cost of the rows before it. Example: start 2000, reference
+        /// prices 1000 and 1500 give calls at 2000 and 3000, ending at 4500.
+        /// </summary>
+        private decimal CalculateTotalHighCostAmount(ref decimal highCostTotal, ref decimal _totalRefPriceInClaim, DataSet dsRecord, List<int> reimbursmentRows, bool resetHighCost, ref decimal atb, ref decimal stb, decimal highCost)
+        {
+            decimal ersattningHCPremains;
+            decimal totalEstimamedExpectedCompensation = 0;
+
+            highCostTotal = highCost;
+
+            foreach (int ersRow in reimbursmentRows)
+            {
+                foreach (DataRow jourRow in dsRecord.Tables["Journal"].Rows)
+                {
+                    if (ersRow == (int)jourRow["ID"])
+                    {
+                        decimal fkRefPrice = (decimal)jourRow.NotDBNull<double>("FKHon2");
+
+                        if (!resetHighCost)
+                        {
+                            // STB
+                            if (GetValidSTBTreatmentCodes().Contains(jourRow["TakstID"].ToString()))
+                            {
+                                decimal price = (decimal)jourRow.NotDBNull<double>("Hon");
+
+                                // While more STB remains than the reference price and the fee
+                                // exceeds it, compensation is based on the full fee (Hon) instead
+                                // of the reference price. The STB is then lowered by the fee and
+                                // may fall below zero, so later rows use the reference price.
+                                if (stb > fkRefPrice && price > fkRefPrice)
+                                {
+                                    ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)price));
+                                }
+                                else
+                                    ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)fkRefPrice));
+
+                                stb = stb - price;
+                            }
+                            else // ATB
+                            {
+                                decimal price = (decimal)jourRow.NotDBNull<double>("Hon");
+
+                                if (atb > fkRefPrice && price > fkRefPrice)
+                                {
+                                    ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)price));
+                                    // goes here if atb-amount had left over to apply, 
+                                    // in this case it is calculated using halfpay and freepay (see GetDentalCompensationSumTVR2008)
+                                }
+                                else
+                                    ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)fkRefPrice));
+
+                                // The ATB is reduced the same way as the STB: by the whole fee,
+                                // even below zero.
+                                atb = atb - price;
+                            }
+
+                            // The reference price in the claim is totalled only when the high cost
+                            // is not reset, so it shows 0 after a reset.
+                            _totalRefPriceInClaim += fkRefPrice;
+
+                        }
+                        else
+                        {
+                            ersattningHCPremains = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCostTotal, (double)fkRefPrice));
+                        }
+
+                        highCostTotal += fkRefPrice;
+                        totalEstimamedExpectedCompensation += ersattningHCPremains;
+                    }
+                }
+            }
+            return totalEstimamedExpectedCompensation;
+        }
+
+        /// <summary>
+        /// Besides the returned total, this refreshes the high-cost and reference-price boxes on
+        /// the form.
+        /// </summary>
+        private decimal CalculateEstimatedAmount(ref decimal estimatedWithOutATBAmount)
+        {
+            decimal highCost = 0; // will be set in UpdateGuiWithHighCostAndRefPrice
+
+            // Fetch the high cost from FK and LOCAL calculation
+            // Fix GUI with TOJ, RP and AP.
+            UpdateGuiWithHighCostAndRefPrice(out highCost);
+
+            List<TreatmentRow> treatmentRows = GetTreatmentRows();
+
+            // STB
+            decimal stbAmount = GetSTBAmount();
+            if (stbAmount > 0)
+                AddSTB(ref treatmentRows, stbAmount);
+
+            // ATB
+            // Vi lägger ATB med i tabellen då det blir enklare så ser att man inte överskrider HCP, som är Patientkostnad - RP - STE. 
+            // Om man sätter den per rad kan ATB hamna på fel ställe i tabellen. T.ex. den delen av ATB som inte används ska inte läggas på den första raden
+            decimal atbAmount = GetATBAmount();
+            if (atbAmount > 0)
+                AddATB(ref treatmentRows, atbAmount);
+
+            CalculatePatientPrice(ref treatmentRows);
+
+            decimal ste = treatmentRows.Where(s => s.SubsidyType == 1).Sum(p => p.STE);
+            decimal hcp = treatmentRows.Sum(a => a.HCP);
+
+            decimal estimatedExpectedAmount = Convert.ToDecimal(_objService.GetDentalCompensationSumTVR2008((double)highCost, (double)hcp));
+
+            // stbAmount and atbAmount were passed by value, so the full requested allowances are
+            // added here, not only the parts AddSTB and AddATB could place on rows.
+            decimal total = (stbAmount + atbAmount + ste + estimatedExpectedAmount); // total = Stödklass2 + ATB +  SBE Klass1 + Ertatning Patient(Reflektera High Cost & RP)
+            return total;
+        }
+
+        /// <summary>
+        /// ebRows holds the record IDs of subsidy type 0 treatments, highest price first. atbToUse
+        /// and stbToUse are consumed only inside the call, and its return value is not used here.
+        /// </summary>
+        private void UpdateGuiWithHighCostAndRefPrice(out decimal highCost)
+        {
+            DataSet dsRecord = _opusGlb.DentalWebService.GetPatientRecordsTVR2008ForHighCostCalculateAmount(_claim.PatientActor_ID);
+
+            List<int> ebRows = _claim.Treatments.Where(s => s.SubsidyType == 0).OrderByDescending(a => a.Price).ThenByDescending(a => a.Price).Select(t => t.Record_ID).ToList();
+
+            highCost = CalculateLocalHighCost(this.chkHighcostResetflag.Checked, dsRecord, _opusGlb.ActiveBusiness.BLID, ebRows);
+
+            this.txtOpusHighCostAmount.Text = highCost.ToString("n");
+
+            decimal totalEstimatedAmount = 0;
+            decimal totalRefPriceInClaim = 0;
+
+            decimal atbToUse = GetATBAmount();
+            decimal stbToUse = GetSTBAmount();
+            CalculateTotalHighCostAmount(ref totalEstimatedAmount, ref totalRefPriceInClaim, dsRecord, ebRows, chkHighcostResetflag.Checked, ref atbToUse, ref stbToUse, highCost);
+            this.txtRefPriceInClaim.Text = totalRefPriceInClaim.ToString("n");
+        }
+
+        /// <summary>
+        /// In the case of connection error to FK, we need to let the user decide if the ATB and STB should not be used
+        /// This depending on if the user have clicked Save with or without Validate
+        /// </summary>
+        /// <param name="estimatedAmountWithoutATB"></param>
+        /// <param name="errorCode"></param>
+        private void ResetATB_InForm(ref decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            // Does nothing unless an ATB or STB box is checked. Undefined and None return without
+            // asking. No_ATB drops the ATB without a question, because of short-circuit
+            // evaluation. Other codes ask the user, with Button3 as the default.
+            if (chkATB1.Checked || chkATB2.Checked || cbUseSTB.Checked)
+            {
+                if (errorCode == FKErrorResponseCode.Undefined || errorCode == FKErrorResponseCode.None)
+                    return;
+                
+                //327 - Tandvårdsbidrag går ej att använda
+                else if (errorCode == FKErrorResponseCode.No_ATB || OPUS.UI.General.UserMessage.ShowQuestion(this,
+                        "Det går just nu inte att kommunicera med försäkringskassan, det går därför inte att bekräfta att det finns något tandvårdsbidrag kvar att utnyttja.\nOm du väljer att spara denna ersättningsbegäran finns det ingen garanti för att patientens tandvårdsbidrag inte redan är utnyttjat. \nVill du ta bort utnyttjandet av patientens tandvårdsbidrag? \n(Ja - Sparas utan att tandvårdsbidraget utnyttjas just nu, Nej - Sparas med tandvårdsbidrag)",
+                        System.Windows.Forms.MessageBoxDefaultButton.Button3) == DialogResult.Yes)
+                {
+                    // _userPressed is false only while the boxes are cleared from code. Only ATB
+                    // is removed here: cbUseSTB stays checked.
+                    _userPressed = false;
+                    chkATB1.Checked = false;
+                    chkATB2.Checked = false;
+                    _userPressed = true;
+                    _claim.ATBUsageCount = 0;
+                    _claim.ATBAmount = 0;
+
+                    // Recomputes the estimate so the form reflects the removed ATB.
+                    CalculateEstimatedAmount(ref estimatedAmountWithoutATB);
+                }
+                else if (errorCode == FKErrorResponseCode.Undefined && OPUS.UI.General.UserMessage.ShowQuestion(this,
+                        "Du har valt att spara utan att validera, det går därför inte att bekräfta att det finns något tandvårdsbidrag kvar att utnyttja.\nOm du väljer att spara denna ersättningsbegäran finns det ingen garanti för att patientens tandvårdsbidrag inte redan är utnyttjat. \nVill du ta bort utnyttjandet av patientens tandvårdsbidrag? \n(Ja - Sparas utan att tandvårdsbidraget utnyttjas just nu, Nej - Sparas med tandvårdsbidrag)",
+                        System.Windows.Forms.MessageBoxDefaultButton.Button3) == DialogResult.Yes)
+                {
+                    _userPressed = false;
+                    chkATB1.Checked = false;
+                    chkATB2.Checked = false;
+                    _userPressed = true;
+                    _claim.ATBUsageCount = 0;
+                    _claim.ATBAmount = 0;
+
+                    CalculateEstimatedAmount(ref estimatedAmountWithoutATB);
+                }
+            }
+        }
+
+        private void SetClaimResponseIfNull_V6(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse4Type_V6 == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        private void SetClaimResponseIfNull_V5(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse4Type_V5 == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        private void SetClaimResponseIfNull_V4(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse4Type == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        private void SetClaimResponseIfNull_V3(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse3Type == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        /// <summary>
+        /// Each SetClaimResponseIfNull variant differs only in which response field it tests. All
+        /// of them always set _validatedTested, whether or not a response exists.
+        /// </summary>
+        private void SetClaimResponseIfNull_V2(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse2Type == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        private void SetClaimResponseIfNull_V8(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse6Type_V8 == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
+
+        private void SetClaimResponseIfNull_V7(decimal estimatedAmountWithoutATB, FKErrorResponseCode errorCode)
+        {
+            if (claimResponse5Type_V7 == null)
+            {
+                ResetATB_InForm(ref estimatedAmountWithoutATB, errorCode);
+            }
+            _validatedTested = true;
+        }
     }
 }

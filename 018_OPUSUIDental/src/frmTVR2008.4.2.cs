@@ -309,5 +309,214 @@ namespace OPUS.UI.Dental
         #endregion
 
         #endregion Methods
+
+        private void SaveValidatedClaimRequest_V7(
+            bool createClaimRecord, bool showSaveMsg)
+        {
+            // Without a claim nothing is saved, the buttons are not refreshed and the form is not
+            // refilled.
+            if (_claim.HasClaim)
+            {
+                // A request ID is given only once, so saving again keeps the same ID.
+                if (_claim.RequestID == System.Guid.Empty)
+                    _claim.RequestID = System.Guid.NewGuid();
+
+                // The claim object takes the current ATB and STB values before the response is
+                // built or saved, so the stored record matches the form.
+                _claim.ATBUsageCount = GetATBUsageCount();
+                _claim.ATBUsageCountVersion = GetATBUsageCountVersion();
+                _claim.ATBAmount = GetATBAmount();
+                _claim.STBAmount = GetSTBAmount();
+                _claim.STBCause = GetSTBCause();
+
+                // When no validation response exists yet, an empty response is built from the
+                // estimated amount. Its claimamount is what gets stored as the claim amount below.
+                if (claimResponse5Type_V7 == null)
+                {
+                    // CalculateEstimatedAmount is given this local by ref, but only its return
+                    // value is used to build the response.
+                    decimal estimatedAmount = 0;
+                    claimResponse5Type_V7
+                        = GetEmptyResponseType_V7(
+                            CalculateEstimatedAmount(ref estimatedAmount));
+                }
+
+                if (createClaimRecord)
+                {
+                    int actorID = 0;
+                    decimal ATBAmount = GetATBAmount();
+                    decimal stbAmount = GetSTBAmount();
+
+                    // First() throws when the claim has no treatments, so a new claim record needs
+                    // at least one treatment. The first treatment's date is the one written into
+                    // the comment and the journal text.
+                    string treatmentDate = _claim.Treatments.First().TreatmentDate.ToShortDateString();
+                    string comment = "Ersättningsbegäran för behandling utförd " + treatmentDate;
+                    // An amount of zero is left out of the comment. For example, ATB 500 with STB
+                    // 0 gives "..., ATB: 500 kr".
+                    if (ATBAmount != 0)
+                        comment = comment + ", ATB: " + ATBAmount.ToString() + " kr";
+                    if (stbAmount != 0)
+                        comment = comment + ", STB: " + stbAmount.ToString() + " kr";
+
+                    string journalText = "Ersättningsbegäran från patient "
+                        + _opusGlb.ActiveCustomer.DisplayedName
+                        + ", pat.nr. " + _opusGlb.ActiveCustomer.CustomerNumber
+                        + " för behandling utförd " + treatmentDate;
+
+                    // Customer number -32000 is looked up to find a counterpart actor; if no
+                    // Customer row comes back, actorID stays 0 and the claim is still saved with
+                    // that value.
+                    DataSet dsCustomers = _opusGlb.MainWebService.GetCustomerByCustomerNo(-32000);
+                    if (dsCustomers.Tables["Customer"].Rows.Count > 0)
+                        actorID = dsCustomers.FirstRowOrDefault<int>("Customer", "ActorID");
+
+                    // A claim that came from a pre-assessment is marked Connected once its claim
+                    // record is created. Claims whose status is None keep it.
+                    if (_claim.PreAssessmentClaimStatus != OPUS.Main.PreAssessmentClaimStatusType.None)
+                        _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Connected;
+
+                    decimal stepAmount = GetSTEAmount();
+                    // The first bool argument is false for reimbursement claims; the
+                    // pre-assessment saves pass true.
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V7(_claim.dsTVR,
+                        claimResponse5Type_V7,
+                        _opusGlb.ActiveEmployee.ELID,
+                        _opusGlb.ActiveBusiness.BLID,
+                        _opusGlb.ActiveCustomer.ActorID,
+                        actorID,
+                        comment,
+                        journalText,
+                        _opusGlb.ActiveUser.UserID,
+                        claimResponse5Type_V7.claimamount,
+                        ATBAmount,
+                        false,
+                        stbAmount,
+                        stepAmount);
+
+                    _dialogResult = DialogResult.OK;
+                }
+                else
+                {
+                    // Updating an existing record sends only the dataset and response; comment,
+                    // journal and amounts are left as they were when the record was created.
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V7(_claim.dsTVR, claimResponse5Type_V7);
+                    _dialogResult = DialogResult.OK;
+                }
+
+                if (showSaveMsg)
+                {
+                    // A positive SeClaimMessageID is taken as proof that the save succeeded.
+                    if (_claim.SeClaimMessageID > 0)
+                        UI.General.UserMessage.ShowInformation(this, "Ersättningsbegäran är sparad");
+                    else
+                        UI.General.UserMessage.ShowWarning("Ersättningsbegäran sparades ej");
+                }
+
+                SetButtonsAndText();
+
+                // HasClaim is checked again after the save before the form is refilled from the
+                // claim.
+                if (_claim.HasClaim)
+                {
+                    fillFormData(_claim);
+                }
+            }
+        }
+
+        private void SaveValidatedClaimRequest_V8(
+            bool createClaimRecord, bool showSaveMsg)
+        {
+            if (_claim.HasClaim)
+            {
+                if (_claim.RequestID == System.Guid.Empty)
+                    _claim.RequestID = System.Guid.NewGuid();
+
+                _claim.ATBUsageCount = GetATBUsageCount();
+                _claim.ATBUsageCountVersion = GetATBUsageCountVersion();
+                _claim.ATBAmount = GetATBAmount();
+                _claim.STBAmount = GetSTBAmount();
+                _claim.STBCause = GetSTBCause();
+                // V8 also copies the treatment location and provider role from the combo boxes
+                // into the claim before saving.
+                SetV8Parameters();
+
+                if (claimResponse6Type_V8 == null)
+                {
+                    decimal estimatedAmount = 0;
+                    claimResponse6Type_V8
+                        = GetEmptyResponseType_V8(
+                            CalculateEstimatedAmount(ref estimatedAmount));
+                }
+
+                if (createClaimRecord)
+                {
+                    int actorID = 0;
+                    decimal ATBAmount = GetATBAmount();
+                    decimal stbAmount = GetSTBAmount();
+                    string treatmentDate = _claim.Treatments.First().TreatmentDate.ToShortDateString();
+                    string comment = "Ersättningsbegäran för behandling utförd " + treatmentDate;
+                    
+                    if (ATBAmount != 0)
+                        comment = comment + ", ATB: " + ATBAmount.ToString() + " kr";
+
+                    if (stbAmount != 0)
+                        comment = comment + ", STB: " + stbAmount.ToString() + " kr";
+
+                    string journalText = "Ersättningsbegäran från patient "
+                        + _opusGlb.ActiveCustomer.DisplayedName
+                        + ", pat.nr. " + _opusGlb.ActiveCustomer.CustomerNumber
+                        + " för behandling utförd " + treatmentDate;
+
+                    // Customer number -32000 is looked up to find a counterpart actor; if no
+                    // Customer row comes back, actorID stays 0 and the claim is still saved with
+                    // that value.
+                    DataSet dsCustomers = _opusGlb.MainWebService.GetCustomerByCustomerNo(-32000);
+                    if (dsCustomers.Tables["Customer"].Rows.Count > 0)
+                        actorID = dsCustomers.FirstRowOrDefault<int>("Customer", "ActorID");
+
+                    if (_claim.PreAssessmentClaimStatus != OPUS.Main.PreAssessmentClaimStatusType.None)
+                        _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Connected;
+
+                    decimal stepAmount = GetSTEAmount();
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V8(_claim.dsTVR,
+                        claimResponse6Type_V8,
+                        _opusGlb.ActiveEmployee.ELID,
+                        _opusGlb.ActiveBusiness.BLID,
+                        _opusGlb.ActiveCustomer.ActorID,
+                        actorID,
+                        comment,
+                        journalText,
+                        _opusGlb.ActiveUser.UserID,
+                        claimResponse6Type_V8.claimamount,
+                        ATBAmount,
+                        false,
+                        stbAmount,
+                        stepAmount);
+
+                    _dialogResult = DialogResult.OK;
+                }
+                else
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V8(_claim.dsTVR, claimResponse6Type_V8);
+                    _dialogResult = DialogResult.OK;
+                }
+
+                if (showSaveMsg)
+                {
+                    if (_claim.SeClaimMessageID > 0)
+                        UI.General.UserMessage.ShowInformation(this, "Ersättningsbegäran är sparad");
+                    else
+                        UI.General.UserMessage.ShowWarning("Ersättningsbegäran sparades ej");
+                }
+
+                SetButtonsAndText();
+
+                if (_claim.HasClaim)
+                {
+                    fillFormData(_claim);
+                }
+            }
+        }
     }
 }

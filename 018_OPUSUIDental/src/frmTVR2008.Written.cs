@@ -31,6 +31,8 @@ namespace OPUS.UI.Dental
         private int _teethCount;
         private int _untreatedTeethCount;
         private DataSet dsFkPatient;
+        // 007's classic service, as frmTVR2008List and frmOPUS reach it: the FK compensation (GetDentalCompensationSumTVR2008)
+        private OPUS.Original.Service _objService = new OPUS.Original.Service();
 
         public frmTVR2008(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
             : this(patientHandler, claimMode)

@@ -631,5 +631,41 @@ namespace OPUS.UI.Dental
         }
 
         #endregion
+
+        private void SaveClaim_V8()
+        {
+            // Save gui stuff
+            if (claimResponse6Type_V8 == null)
+            {
+                // Runs only when no V8 response exists yet. An empty response is built from the
+                // estimated amount, and the claim is saved as unvalidated. Personal numbers are
+                // stored without hyphens.
+                decimal estAmt = 0;
+                claimResponse6Type_V8 = GetEmptyResponseType_V8(CalculateEstimatedAmount(ref estAmt));
+                _claim.SaveDataAsUnvalidated_V3(int.Parse(_opusGlb.ActiveBusiness.ClinicNo),
+                                    _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", ""),
+                                    GetPatientPersonalNo(_claim.PatientActor_ID).Replace("-", ""),
+                                    GetATBAmount(), GetATBUsageCount(), GetATBUsageCountVersion(), _teethCount, _untreatedTeethCount,
+                                    GetSTBAmount(), GetSTBCause()
+                                    );
+                // Need a seClaimMessageID
+                if (_claim.SeClaimMessageID < 0) _claim.SetAdded(true, false, false, false);
+            }
+
+            PreAssessmentClaimStatusType status = _claim.PreAssessmentClaimStatus;
+
+            if (_claim.SeClaimMessageID > 0)// Is an update not new
+            {
+                // Only New or Denied pre-assessments reuse the existing row. Any other status
+                // falls through to the call below, which passes true as the first argument.
+                if (status == PreAssessmentClaimStatusType.New ||
+                    status == PreAssessmentClaimStatusType.Denied)
+                {
+                    SaveValidatedClaimRequest_V8(false, true);
+                    return; // Prevent creation of new row
+                }
+            }
+            SaveValidatedClaimRequest_V8(true, true);
+        }
     }
 }
