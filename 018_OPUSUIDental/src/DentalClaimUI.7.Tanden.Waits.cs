@@ -221,11 +221,6 @@ namespace OPUS.UI.Dental
             return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
         }
 
-        public DataSet ProcessClaimResponses_V3(int businessID, string clinicID, Guid requestID)
-        {
-            return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V3(businessID, clinicID, requestID);
-        }
-
         /// <summary>
         /// Validate xml message in FK and if valid save it
         /// </summary>

@@ -393,5 +393,10 @@ namespace OPUS.UI.Dental
         {
             return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V3(businessID, organizationNo, clinicID);
         }
+
+        public DataSet ProcessClaimResponses_V3(int businessID, string clinicID, Guid requestID)
+        {
+            return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V3(businessID, clinicID, requestID);
+        }
     }
 }

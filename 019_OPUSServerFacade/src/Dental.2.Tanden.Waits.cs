@@ -10,12 +10,6 @@ namespace OPUS.Server.Facade
 {
 	public partial class Dental : OPUS.Server.Facade.Base
     {
-		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID, Guid requestID)
-		{
-			TandenFacade tandenFacade = new TandenFacade();
-			tandenFacade.LoginInfo = this.LoginInfo;
-			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID, requestID);
-		}		
 
 		public Guid TandenTestConnectivity_V3(string strUserSSN, int businessID, string organizationNo)
 		{

@@ -396,5 +396,12 @@ namespace OPUS.Server.Facade
 			tandenFacade.LoginInfo = this.LoginInfo;
 			return tandenFacade.TandenGetMessage_V3(strUserSSN, businessID, organizationNumber, clinicID);
 		}
+
+		public DataSet ProcessClaimResponses_V3(int businessID, string clinicID, Guid requestID)
+		{
+			TandenFacade tandenFacade = new TandenFacade();
+			tandenFacade.LoginInfo = this.LoginInfo;
+			return tandenFacade.ProcessClaimResponses_V3(businessID, clinicID, requestID);
+		}		
     }
 }

@@ -39,12 +39,5 @@ namespace OPUS.WebService
 
             return dental.TandenTestConnectivity_V3(personalIdentityNumber, businessID, organizationNo);
         }
-
-        public System.Data.DataSet ProcessClaimResponses_V3(int businessID, string clinicID, System.Guid requestID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = LoginInfo;
-            return dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
-        }
     }
 }

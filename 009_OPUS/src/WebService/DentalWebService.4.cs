@@ -630,5 +630,12 @@ namespace OPUS.WebService
             string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
             return dental.TandenGetMessage_V3(personalIdentityNumber, businessID, organizationNo, clinicID, requestID);
         }
+
+        public System.Data.DataSet ProcessClaimResponses_V3(int businessID, string clinicID, System.Guid requestID)
+        {
+            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
+            dental.LoginInfo = LoginInfo;
+            return dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
+        }
     }
 }

@@ -49,4 +49,17 @@ namespace OPUS.Main
         Protetik = 800,
         Tandreglering = 900
     }
+
+    // Written from its one use: the attachment pass of TandenFacade.29's ProcessClaimResponses_V3 with a request id
+    // registers the FK file item under (IntegrationSystemEnum.Tandlakarforbundet, FKFileItemTypeEnum.RaintgenAttachment);
+    // the same pass in the other facade versions (TandenFacade.26, .8, .19, Rallavik TandenFacadeV3) passes 2 and 1000.
+    public enum IntegrationSystemEnum
+    {
+        Tandlakarforbundet = 2
+    }
+
+    public enum FKFileItemTypeEnum
+    {
+        RaintgenAttachment = 1000
+    }
 }
