@@ -248,5 +248,110 @@ namespace OPUS.UI.Dental
             SetButtonsAndText();
             _dialogResult = DialogResult.OK;
         }
+
+        /// <summary>
+        /// Saves and sends a pre-assessment as message version 3: stores the request if it has no
+        /// message ID yet, then sends it if it now has one.
+        /// </summary>
+        private void SendPreAssessmentClaimRequest_V3(ref frmSynchronousStatusInfo infoFrm)
+        {
+            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
+            // Dashes are removed from the employee's personal number before it is passed on.
+            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+            if (_claim.HasClaim)
+            {
+                int? teethCount = null;
+                if (txtTeethCount.Enabled)
+                    teethCount = int.Parse(txtTeethCount.Text);
+                int? untreatedTeethCount = null;
+                if (txtUntreatedTeethCount.Enabled)
+                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
+
+                // ClinicNo must parse as an int or this throws before saving.
+                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    SaveValidatedPreassessmentRequest_V3();
+                }
+                if (_claim.SeClaimMessageID > 0)
+                {
+                    infoFrm.Show();
+                    Application.DoEvents();
+                    DataSet resultSet = _claim.dsTVR;
+                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V3(orgNo, ref resultSet);
+                    _claim.dsTVR = resultSet;
+                    infoFrm.Close();
+                    if (tcOutId != Guid.Empty)
+                    {
+                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
+                    }
+                }
+                SetButtonsAndText();
+                _dialogResult = DialogResult.OK;
+            }
+
+        }
+
+        /// <summary>
+        /// Version 3 of the claim submission; the steps and stop conditions are the same as version
+        /// 2, with V3 service calls and claimResponse3Type.
+        /// </summary>
+        private void SubmitClaim_V3(ref frmSynchronousStatusInfo frm)
+        {
+            DialogResult dlgReturn = DialogResult.Cancel;
+            if (!_claim.HasClaim)
+                return;
+
+            if (!Check14DayRule()) return;
+
+            string personalNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+            int clinicId = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+            DateTime fromDate = DateTime.Now;
+
+            if (_claim.CreatedDate > DateTime.MinValue)
+            {
+                fromDate = _claim.CreatedDate;
+                if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+                    personalNo = _claim.FirstClaimRow["PatientID"].ToString();
+                if (_claim.ClinicID > 0)
+                    clinicId = _claim.ClinicID;
+            }
+
+            if (_opusGlb.DentalWebService.CountPreviousClaims_V3(clinicId, personalNo, fromDate, true) > 0)
+            {
+                UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan du kan fortsätta!");
+                return;
+            }
+
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+            if ((_claim.SeClaimMessageID <= 0))
+            {
+                _claim.SetAdded(true, false, true, true);
+                if (claimResponse3Type == null)
+                {
+                    decimal tmp = default(decimal);
+                    claimResponse3Type = GetEmptyResponseType_V3(CalculateEstimatedAmount(ref tmp));
+                }
+                SaveValidatedClaimRequest_V3(true, false);
+            }
+            if (_claim.SeClaimMessageID > 0)
+            {
+                frm.Show();
+                string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+                DataSet resultSet = _claim.dsTVR;
+                dlgReturn = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V3(orgNo, ref resultSet);
+                _claim.dsTVR = resultSet;
+                frm.Close();
+            }
+            if (dlgReturn == DialogResult.Yes)
+            {
+                UserMessage.ShowInformation(this, "Ersättningsbegäran är skickad till FK");
+                _opusGlb.AuditAddRecord(null, new OpusAuditEventArgs(_opusGlb.ActiveEmployee.ActorID, _opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveCustomer.ActorID, AuditTable.FunctionCall, 0, 0, AuditType.Unspecified, AuditEvent.OpusPrint_TVR_PatienID, AuditSeverity.Normal, "Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), false));
+            }
+            SetButtonsAndText();
+            _dialogResult = DialogResult.OK;
+
+        }
     }
 }

@@ -518,5 +518,53 @@ namespace OPUS.UI.Dental
                 }
             }
         }
+
+        private void SaveValidatedPreassessmentRequest_V3()
+        {
+            if (_claim.HasClaim)
+            {
+                _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Sent;
+                // From V3 onward the reason typed into the form is stored with the pre-assessment.
+                _claim.PreAssessmentReason = txtPreAssessmentReason.Text;
+
+                if (claimResponse3Type == null)
+                {
+                    FilterSelectedRows_V2();
+                    claimResponse3Type = GetEmptyResponseType_V3(0);
+
+                    _claim.SaveDataAsUnvalidated(
+                        int.Parse(_opusGlb.ActiveBusiness.ClinicNo),
+                        _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", ""),
+                        GetPatientPersonalNo(_claim.PatientActor_ID).Replace("-", ""));
+                }
+
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR,
+                        claimResponse3Type,
+                        _opusGlb.ActiveEmployee.ELID,
+                        _opusGlb.ActiveBusiness.BLID,
+                        _opusGlb.ActiveCustomer.ActorID,
+                        0,
+                        "Förhandsprövning",
+                        "",
+                        _opusGlb.ActiveUser.UserID,
+                        claimResponse3Type.claimamount,
+                        GetATBAmount(),
+                        true,
+                        GetSTBAmount());
+                }
+                else
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR, claimResponse3Type);
+                }
+
+                _dialogResult = DialogResult.OK;
+                UI.General.UserMessage.ShowInformation(this, "Förhandsprövningen är sparad");
+                SetButtonsAndText();
+
+                fillFormData(_claim);
+            }
+        }
     }
 }

@@ -1,7 +1,8 @@
 // Members of frmTVR2008 that wait, moved unchanged out of the pieces that build (each marked with its piece and first
-// error); left out of the build. Re-tried (s7) with the field _objService given: 18 went back to their pieces, 47 wait.
+// error); left out of the build. Re-tried (s7) with the field _objService given and the V3 save/validate calls
+// (DentalClaimUI.7.Tanden.V3.cs): 22 went back to their pieces, 43 wait.
 // They wait for: the UISeTVR2008 Tanden members in the left-out .Tanden.Waits pieces (ValidateRequest_V2..V8,
-// TandenSaveClaimRequest_V3/_V4, TandenSubmitAndSaveClaimRequest_V4/_V8, TandenPreAssessmentClaimRequest_V4/_V6/_V7);
+// TandenSaveClaimRequest_V4, TandenSubmitAndSaveClaimRequest_V4/_V8, TandenPreAssessmentClaimRequest_V4/_V6/_V7);
 // ProcessClaimResponses_V2 and the request-id form of ProcessClaimResponses_V3 (TandenGetMessageAndProcessClaimResponses);
 // DentalWebService.CountPreviousClaims_V4; the SIO validation client
 // (_sioValdationResponse), frmEditTVRNotes and RefreshFKFileStatusInfo, which stand nowhere; or for members here.
@@ -1249,68 +1250,6 @@ namespace OPUS.UI.Dental
 			}
 		}
 
-        // from frmTVR2008.3.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenSaveClaimRequest_V3' and no accessi
-		/// <summary>
-		/// Version-3 save. Like V2, but it also stores the ATB usage-count version and the STB
-		/// amount and cause. A nonzero STB amount is added to the description.
-		/// </summary>
-		private void SaveValidatedClaimRequest_V3(bool createClaimRecord, bool showSaveMsg) 
-		{
-			if (_claim.HasClaim) 
-			{
-				if (_claim.RequestID == System.Guid.Empty)
-					_claim.RequestID = System.Guid.NewGuid();
-				_claim.ATBUsageCount = this.GetATBUsageCount();
-				_claim.ATBUsageCountVersion = this.GetATBUsageCountVersion();
-				_claim.ATBAmount = this.GetATBAmount();
-				_claim.STBAmount = this.GetSTBAmount();
-				_claim.STBCause = this.GetSTBCause();
-
-				if (createClaimRecord) 
-				{
-					int userID = 0;
-					decimal atbAmount = GetATBAmount();
-					decimal stbAmount = GetSTBAmount();
-
-					string treatmentDate = _claim.Treatments.First<SEClaimMessageTreatment>().TreatmentDate.ToShortDateString();
-
-					string description = "Ersättningsbegäran för behandling utförd " + treatmentDate;
-					if (atbAmount != 0) description += ", ATB: " + atbAmount.ToString() + " kr";
-					if (stbAmount != 0) description += ", STB: " + stbAmount.ToString() + " kr";
-					string details = "Ersättningsbegäran från patient " + _opusGlb.ActiveCustomer.DisplayedName + ", pat.nr. " + _opusGlb.ActiveCustomer.CustomerNumber.ToString() + " för behandling utförd " + treatmentDate;
-
-					DataSet dsCustomer = _opusGlb.MainWebService.GetCustomerByCustomerNo(-32000);//Patientens sekretessmarkerade nr.
-
-					if (dsCustomer.Tables["Customer"].Rows.Count != 0) 
-						userID = dsCustomer.FirstRowOrDefault<int>("Customer", "ActorID");
-
-					if (_claim.PreAssessmentClaimStatus != PreAssessmentClaimStatusType.NoValue)
-						_claim.PreAssessmentClaimStatus = PreAssessmentClaimStatusType.Cancelled;
-
-					_claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR, claimResponse3Type, _opusGlb.ActiveEmployee.ELID, _opusGlb.ActiveBusiness.BLID, _opusGlb.ActiveCustomer.ActorID, userID, description, details, _opusGlb.ActiveUser.UserID, claimResponse3Type.claimamount,atbAmount,false,stbAmount);
-					this._dialogResult = DialogResult.OK;
-				} 
-				else 
-				{
-					_claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR, claimResponse3Type);
-					this._dialogResult = DialogResult.OK;
-				}
-
-				// Notify user
-				if (showSaveMsg) 
-				{
-					if (_claim.SeClaimMessageID > 0)
-						UserMessage.ShowInformation(this, "Ersättningsbegäran är sparad");
-					else
-						UserMessage.ShowWarning("Ersättningsbegäran sparades ej");
-				}
-
-				this.SetButtonsAndText();
-				if (_claim.HasClaim)
-					fillFormData(_claim);
-			}
-		}
-
         // from frmTVR2008.3.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenSubmitAndSaveClaimRequest_V8' and n
 		/// <summary>
 		/// Same flow as SubmitClaim_V6, using the version-8 count, response, save and submit calls.
@@ -1605,55 +1544,6 @@ namespace OPUS.UI.Dental
             }
         }
 
-        // from frmTVR2008.4.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenSaveClaimRequest_V3' and no accessi
-        private void SaveValidatedPreassessmentRequest_V3()
-        {
-            if (_claim.HasClaim)
-            {
-                _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Sent;
-                // From V3 onward the reason typed into the form is stored with the pre-assessment.
-                _claim.PreAssessmentReason = txtPreAssessmentReason.Text;
-
-                if (claimResponse3Type == null)
-                {
-                    FilterSelectedRows_V2();
-                    claimResponse3Type = GetEmptyResponseType_V3(0);
-
-                    _claim.SaveDataAsUnvalidated(
-                        int.Parse(_opusGlb.ActiveBusiness.ClinicNo),
-                        _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", ""),
-                        GetPatientPersonalNo(_claim.PatientActor_ID).Replace("-", ""));
-                }
-
-                if (_claim.SeClaimMessageID <= 0)
-                {
-                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR,
-                        claimResponse3Type,
-                        _opusGlb.ActiveEmployee.ELID,
-                        _opusGlb.ActiveBusiness.BLID,
-                        _opusGlb.ActiveCustomer.ActorID,
-                        0,
-                        "Förhandsprövning",
-                        "",
-                        _opusGlb.ActiveUser.UserID,
-                        claimResponse3Type.claimamount,
-                        GetATBAmount(),
-                        true,
-                        GetSTBAmount());
-                }
-                else
-                {
-                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V3(_claim.dsTVR, claimResponse3Type);
-                }
-
-                _dialogResult = DialogResult.OK;
-                UI.General.UserMessage.ShowInformation(this, "Förhandsprövningen är sparad");
-                SetButtonsAndText();
-
-                fillFormData(_claim);
-            }
-        }
-
         // from frmTVR2008.5.2.cs: CS0103 The name '_sioValdationResponse' does not exist in the current context
         private void ApplySio10T()
         {
@@ -1834,113 +1724,6 @@ namespace OPUS.UI.Dental
             {
                 this.HandleError(ex);
             }
-        }
-
-        // from frmTVR2008.2.2.cs: CS0103 The name 'SaveValidatedPreassessmentRequest_V3' does not exist in the current context
-        /// <summary>
-        /// Saves and sends a pre-assessment as message version 3: stores the request if it has no
-        /// message ID yet, then sends it if it now has one.
-        /// </summary>
-        private void SendPreAssessmentClaimRequest_V3(ref frmSynchronousStatusInfo infoFrm)
-        {
-            string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
-            // Dashes are removed from the employee's personal number before it is passed on.
-            string personalNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
-            string orgNo = _opusGlb.ActiveBusiness.OrgNo;
-            if (_claim.HasClaim)
-            {
-                int? teethCount = null;
-                if (txtTeethCount.Enabled)
-                    teethCount = int.Parse(txtTeethCount.Text);
-                int? untreatedTeethCount = null;
-                if (txtUntreatedTeethCount.Enabled)
-                    untreatedTeethCount = int.Parse(txtUntreatedTeethCount.Text);
-
-                // ClinicNo must parse as an int or this throws before saving.
-                _claim.SaveDataAsPreAssessmentRequest_V3(_claimMode, dtpPlannedTreatmentDate.Value, int.Parse(clinicNo), personalNo, teethCount, untreatedTeethCount, GetATBUsageCount(), GetATBUsageCountVersion(), GetATBAmount(), chkHighcostResetflag.Checked, GetSTBAmount());
-                if (_claim.SeClaimMessageID <= 0)
-                {
-                    SaveValidatedPreassessmentRequest_V3();
-                }
-                if (_claim.SeClaimMessageID > 0)
-                {
-                    infoFrm.Show();
-                    Application.DoEvents();
-                    DataSet resultSet = _claim.dsTVR;
-                    Guid tcOutId = _uiTVR2008Dental.TandenPreAssessmentClaimRequest_V3(orgNo, ref resultSet);
-                    _claim.dsTVR = resultSet;
-                    infoFrm.Close();
-                    if (tcOutId != Guid.Empty)
-                    {
-                        UserMessage.ShowInformation(this, "Förhandsprövningen är skickad till FK");
-                    }
-                }
-                SetButtonsAndText();
-                _dialogResult = DialogResult.OK;
-            }
-
-        }
-
-        // from frmTVR2008.2.2.cs: CS0103 The name 'SaveValidatedClaimRequest_V3' does not exist in the current context
-        /// <summary>
-        /// Version 3 of the claim submission; the steps and stop conditions are the same as version
-        /// 2, with V3 service calls and claimResponse3Type.
-        /// </summary>
-        private void SubmitClaim_V3(ref frmSynchronousStatusInfo frm)
-        {
-            DialogResult dlgReturn = DialogResult.Cancel;
-            if (!_claim.HasClaim)
-                return;
-
-            if (!Check14DayRule()) return;
-
-            string personalNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
-            int clinicId = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
-            DateTime fromDate = DateTime.Now;
-
-            if (_claim.CreatedDate > DateTime.MinValue)
-            {
-                fromDate = _claim.CreatedDate;
-                if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
-                    personalNo = _claim.FirstClaimRow["PatientID"].ToString();
-                if (_claim.ClinicID > 0)
-                    clinicId = _claim.ClinicID;
-            }
-
-            if (_opusGlb.DentalWebService.CountPreviousClaims_V3(clinicId, personalNo, fromDate, true) > 0)
-            {
-                UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan du kan fortsätta!");
-                return;
-            }
-
-            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
-            if ((_claim.SeClaimMessageID <= 0))
-            {
-                _claim.SetAdded(true, false, true, true);
-                if (claimResponse3Type == null)
-                {
-                    decimal tmp = default(decimal);
-                    claimResponse3Type = GetEmptyResponseType_V3(CalculateEstimatedAmount(ref tmp));
-                }
-                SaveValidatedClaimRequest_V3(true, false);
-            }
-            if (_claim.SeClaimMessageID > 0)
-            {
-                frm.Show();
-                string orgNo = _opusGlb.ActiveBusiness.OrgNo;
-                DataSet resultSet = _claim.dsTVR;
-                dlgReturn = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V3(orgNo, ref resultSet);
-                _claim.dsTVR = resultSet;
-                frm.Close();
-            }
-            if (dlgReturn == DialogResult.Yes)
-            {
-                UserMessage.ShowInformation(this, "Ersättningsbegäran är skickad till FK");
-                _opusGlb.AuditAddRecord(null, new OpusAuditEventArgs(_opusGlb.ActiveEmployee.ActorID, _opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveCustomer.ActorID, AuditTable.FunctionCall, 0, 0, AuditType.Unspecified, AuditEvent.OpusPrint_TVR_PatienID, AuditSeverity.Normal, "Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), false));
-            }
-            SetButtonsAndText();
-            _dialogResult = DialogResult.OK;
-
         }
 
         // from frmTVR2008.4.2.cs: CS0103 The name 'SubmitClaim_V8' does not exist in the current context
@@ -2216,7 +1999,7 @@ namespace OPUS.UI.Dental
             this.OpenFKFileManagement(false, getPermissionForActiveBusiness());
         }
 
-        // from frmTVR2008.5.2.cs: CS0103 The name 'TandenGetMessage' does not exist in the current context
+        // from frmTVR2008.5.2.cs: CS0103 The name 'TandenGetMessageAndProcessClaimResponses' does not exist in the current context
         private void GetMessage()
         {
             if (!_claim.HasClaim)
@@ -2262,7 +2045,7 @@ namespace OPUS.UI.Dental
             }
         }
 
-        // from frmTVR2008.cs: CS1061 'frmTVR2008' does not contain a definition for 'SaveValidatedPreassessmentRequest_V3' and
+        // from frmTVR2008.cs: CS1061 'frmTVR2008' does not contain a definition for 'SaveValidatedPreassessmentRequest_V4'
         private void SaveValidatedPreassessmentRequest()
         {
             // Dispatches on FK service version. A version not listed here does nothing.
