@@ -194,3 +194,17 @@ namespace OPUS.UI.Scheduler
         BatchPrint = 1
     }
 }
+
+namespace OPUS.UI.Scheduler
+{
+    // The code of a booking (Booking.BookingCode, 070's Booking.BookingCode int). UIScheduler.DeleteBooking audits the
+    // permanent deletion of a temporary patient's booking whose code lies in the ranges OPEN..COOP or HMO2..CARIOUS;
+    // the booking form writes 0 (no code). The first commit names no values: new, in the order of those ranges.
+    public enum eBookingCode
+    {
+        BOOKING_CODE_OPEN = 1,
+        BOOKING_CODE_COOP = 2,
+        BOOKING_CODE_HMO2 = 3,
+        BOOKING_CODE_CARIOUS = 4
+    }
+}

@@ -549,7 +549,9 @@ namespace OPUS.Main
         NONE = None,
         // 007's frmSnomedToothHealthStatus asks ToolbarButton of the extended-statistics module (an Application_Yes entity):
         // its single right, Yes.
-        ToolbarButton = Yes
+        ToolbarButton = Yes,
+        // 055's UIScheduler.DeleteBooking asks DELETE (beside WRITE) of bookings: the Delete right.
+        DELETE = Delete
     }
 
     [Serializable]

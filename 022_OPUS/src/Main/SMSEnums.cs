@@ -13,7 +13,11 @@ namespace OPUS.Main
         // booking's SMS stands nowhere: new.
         ReminderSMSHandlingUseObservationSettingOnPatient = WantsSMS,
         NoReminderSMSHandling = Mobile,
-        ReminderSMSHandlingOverrideObservationSettingOnPatient = 3
+        ReminderSMSHandlingOverrideObservationSettingOnPatient = 3,
+        // 055's UIScheduler.DeleteBooking (as eHandleSMSReminder) sends the cancellation SMS to every patient with a
+        // mobile number (Mobile), or as the patient and guardians chose (WantsSMS).
+        RECALL_ALL = Mobile,
+        DECIDED_BY_PATIENT = WantsSMS
     }
 
     [Serializable]

@@ -343,7 +343,10 @@ namespace OPUS.Main
         boolPreSetEmployeeFromCalcWorkHours = 61,
         // 055's UIScheduler.CallCenterBookingIsOk: in the call centre function (070's seeded setting 39 of group 3000,
         // all working hours and bookings on the resources) a booking takes its employee from the working hours.
-        InheritEmpBooking = Callcenterfunction
+        InheritEmpBooking = Callcenterfunction,
+        // 055's UIScheduler.DeleteBooking: deleting another employee's booking goes without a warning. No seed row or
+        // SQL of the first commit names it: new, the next unused number.
+        DELETE_BOOKING_CROSS_EMPLOYEES = 62
     }
 
     // The setting groups by name (the GroupCode of 070's Setting rows), as 055's frmToday asks for its group.

@@ -42,6 +42,9 @@ namespace OPUS.Main
         // 055's appointment statistics counts the hours of kept (Confirmed, above) and missed bookings.
         Absent = Absentee,
         // 055's frmBooking: a booking changed after it was made, the booking with history.
-        ActiveModified = ActiveWithHistory
+        ActiveModified = ActiveWithHistory,
+        // 055's UIScheduler.DeleteBooking: the booking in force, and the booking cancelled (kept for its history).
+        BOOKING_OK = Active,
+        BOOKING_CANCELLED = Cancelled
     }
 }

@@ -33,6 +33,9 @@ namespace OPUS.Main
 		// stand nowhere in the first commit and no caller passes them: new, the next unused numbers.
 		QuickRecall = QuickCallSystem,
 		TimeWatch = 8, // new
-		OpenHealth = 9 // new
+		OpenHealth = 9, // new
+        // 055's UIScheduler.DeleteBooking puts a booking the clinic cancelled back on the waiting list (to ask the
+        // patient for a new time).
+        WAITING_RESURVEYQUESTION_CLINICCANCELLED = WaitingList
     };
 }

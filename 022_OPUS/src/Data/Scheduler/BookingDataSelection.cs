@@ -24,6 +24,10 @@ namespace OPUS.Data.Scheduler
         // 055's UIScheduler.SaveBooking names these in another version's form: the Booking row comes with every selection.
         BOOKING = None,
         TREATMENT = Treatment,
-        LINKED_FORM = 512 // new: SaveBooking also asks for the booking's linked forms; the fetcher selects no such table (512: the next free flag)
+        LINKED_FORM = 512, // new: SaveBooking also asks for the booking's linked forms; the fetcher selects no such table (512: the next free flag)
+        // 055's UIScheduler.DeleteBooking names these in the same version's form: the patient, and the treatments' records
+        // (the fetcher's Treatment selection brings lnkBookingTreatment with its Record rows).
+        CUSTOMER = Patient,
+        JOURNAL = Treatment
     }
 }

@@ -13,6 +13,8 @@ namespace OPUS.Data.Scheduler
         SchemaBatch = 2,
         // 055's frmBooking reads the day's work periods as the appointment book does: the rows alone.
         PeriodSortableAll = BasicData,
-        CommentSortableAll = BasicData
+        CommentSortableAll = BasicData,
+        // 055's UIScheduler.DeleteWorkingHour reads one work period by its ID: the rows alone.
+        WORKPERIOD = BasicData
     }
 }
