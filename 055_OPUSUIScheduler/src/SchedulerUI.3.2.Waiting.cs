@@ -1,7 +1,5 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.3.2.cs; each member with its first error:
-//   private void bookingMI_Click(object sender, EventArgs e)  --  CS0246: The type or namespace name 'OpusPatient' could not be found
-//   private OpusContextMenu GetPopupWorkPeriodMenu(WorkingHour workingHour)  --  CS0117: 'eWorkingHourStatus' does not contain a definition for 'Planned'
 //   private void HideControls(bool visible)  --  CS0117: 'PlannerSettings' does not contain a definition for 'UseClassicWorkHoursView'
 //   private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayIconsOnBooking' and no accessible extension method 'DisplayIconsOnBooking' accepting a first argument of type 'OpusAppGrid' could be found
 //   private void cmdProviderSetting_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerEmployee' and no accessible extension method 'OpenPlannerEmployee' accepting a first argument of type 'UIScheduler' could be found
@@ -28,69 +26,6 @@ namespace OPUS.UI.Scheduler
 {
     public partial class SchedulerUI
     {
-        /// <summary>
-        /// Opens a communication item for the patient of the selected booking
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void bookingMI_Click(object sender, EventArgs e)
-        {
-
-            // Assumes the selected slot is a Booking whose patient is an OpusPatient. Otherwise
-            // the casts throw.
-            Booking booking = ((Booking)_selectedTimeSlot);
-            OpusPatient patient = (OpusPatient)booking.Patient;
-            // The address-protection check and audit entry must come before any patient data is
-            // passed on. If the login is refused, nothing is opened.
-            if (
-                !_objUI.AddressProtectionLogin(patient.AddressProtection, patient.ActorID, AuditTable.Patient, AuditType.Print, 9908, string.Format("PatientID {0} communication template print with code 6/7", patient.ActorID))
-               ) return;
-
-            // The key set holds one "Patient" table with a single row of ActorID and BookingID.
-            // The columns take the runtime types of those values, int and long.
-            DataSet dsKeys = new DataSet();
-            int actorId = patient.ActorID;
-            long bookingID = booking.BookingID;
-            dsKeys.Tables.Add("Patient");
-            dsKeys.Tables["Patient"].Columns.Add("ActorID", actorId.GetType());
-            dsKeys.Tables["Patient"].Columns.Add("BookingID", bookingID.GetType());
-            dsKeys.Tables["Patient"].Rows.Add(new object[] { actorId, bookingID });
-
-            // The clicked menu item's Tag must hold a GUID string naming the communication
-            // template. A missing or malformed Tag throws here.
-            OpusUserControl opusUserControl = new frmCommunicationItem(new Guid((((MenuItem)sender).Tag).ToString()), dsKeys, true);
-            ((frmCommunicationItem)opusUserControl).ShowDialog();
-        }
-
-        /// <summary>
-        /// Shows popup menu for a working period
-        /// </summary>
-        /// <param name="workingHour"></param>
-        /// <returns></returns>
-        private OpusContextMenu GetPopupWorkPeriodMenu(WorkingHour workingHour)
-        {
-            // Move options are offered only for Planned work periods.
-            if (workingHour.Status != eWorkingHourStatus.Planned)
-            {
-                frmScheduler.mnuMoveDayWorkingHour.Visible = false;
-                frmScheduler.mnuMoveWorkingHour.Visible = false;
-            }
-            else
-            {
-                // Virtual resources cannot move a whole day, but the single move stays available.
-                if (_selectedTimeSlot.Resource.Virtual)
-                    frmScheduler.mnuMoveDayWorkingHour.Visible = false;
-                else
-                    frmScheduler.mnuMoveDayWorkingHour.Visible = true;
-
-                frmScheduler.mnuMoveWorkingHour.Visible = true;
-            }
-            // The check mark is set every time the menu is requested, so it matches the work
-            // period that was right-clicked.
-            frmScheduler.mnuWorkingHourAcceptRecall.Checked = workingHour.AcceptRecall;
-            return frmScheduler.cmnuWorkingHour;
-        }
-
         /// <summary>
         /// Sets the state of controls when the booking, workingHour or task
         /// list is hidden or not

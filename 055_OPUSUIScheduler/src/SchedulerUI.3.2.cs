@@ -14,6 +14,9 @@ using OPUS.UI.Main;
 using OPUS.UI.Main.Communication;
 // stands nowhere: using OPUS.UI.Main.Journal;
 using OPUS.UI.Scheduler.Properties;
+// bookingMI_Click names the booking's patient and the communication form it opens under these names.
+using OpusPatient = OPUS.Data.Main.Patient;
+using OpusUserControl = OPUS.UI.General.frmBase;
 
 namespace OPUS.UI.Scheduler
 {
@@ -313,6 +316,69 @@ namespace OPUS.UI.Scheduler
             {
                 HandleError(ex);
             }
+        }
+
+        /// <summary>
+        /// Opens a communication item for the patient of the selected booking
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void bookingMI_Click(object sender, EventArgs e)
+        {
+
+            // Assumes the selected slot is a Booking whose patient is an OpusPatient. Otherwise
+            // the casts throw.
+            Booking booking = ((Booking)_selectedTimeSlot);
+            OpusPatient patient = (OpusPatient)booking.Patient;
+            // The address-protection check and audit entry must come before any patient data is
+            // passed on. If the login is refused, nothing is opened.
+            if (
+                !_objUI.AddressProtectionLogin(patient.AddressProtection, patient.ActorID, AuditTable.Patient, AuditType.Print, 9908, string.Format("PatientID {0} communication template print with code 6/7", patient.ActorID))
+               ) return;
+
+            // The key set holds one "Patient" table with a single row of ActorID and BookingID.
+            // The columns take the runtime types of those values, int and long.
+            DataSet dsKeys = new DataSet();
+            int actorId = patient.ActorID;
+            long bookingID = booking.BookingID;
+            dsKeys.Tables.Add("Patient");
+            dsKeys.Tables["Patient"].Columns.Add("ActorID", actorId.GetType());
+            dsKeys.Tables["Patient"].Columns.Add("BookingID", bookingID.GetType());
+            dsKeys.Tables["Patient"].Rows.Add(new object[] { actorId, bookingID });
+
+            // The clicked menu item's Tag must hold a GUID string naming the communication
+            // template. A missing or malformed Tag throws here.
+            OpusUserControl opusUserControl = new frmCommunicationItem(new Guid((((MenuItem)sender).Tag).ToString()), dsKeys, true);
+            ((frmCommunicationItem)opusUserControl).ShowDialog();
+        }
+
+        /// <summary>
+        /// Shows popup menu for a working period
+        /// </summary>
+        /// <param name="workingHour"></param>
+        /// <returns></returns>
+        private OpusContextMenu GetPopupWorkPeriodMenu(WorkingHour workingHour)
+        {
+            // Move options are offered only for Planned work periods.
+            if (workingHour.Status != eWorkingHourStatus.Planned)
+            {
+                frmScheduler.mnuMoveDayWorkingHour.Visible = false;
+                frmScheduler.mnuMoveWorkingHour.Visible = false;
+            }
+            else
+            {
+                // Virtual resources cannot move a whole day, but the single move stays available.
+                if (_selectedTimeSlot.Resource.Virtual)
+                    frmScheduler.mnuMoveDayWorkingHour.Visible = false;
+                else
+                    frmScheduler.mnuMoveDayWorkingHour.Visible = true;
+
+                frmScheduler.mnuMoveWorkingHour.Visible = true;
+            }
+            // The check mark is set every time the menu is requested, so it matches the work
+            // period that was right-clicked.
+            frmScheduler.mnuWorkingHourAcceptRecall.Checked = workingHour.AcceptRecall;
+            return frmScheduler.cmnuWorkingHour;
         }
     }
 }

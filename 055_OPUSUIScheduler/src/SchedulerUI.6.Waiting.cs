@@ -9,7 +9,6 @@
 //   private void DeletePreblock_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblock' and no accessible extension method 'DeletePreblock' accepting a first argument of type 'UIScheduler' could be found
 //   private void DeletePreblockSerie_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblockSerie' and no accessible extension method 'DeletePreblockSerie' accepting a first argument of type 'UIScheduler' could be found
 //   private void EditPreDef_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBookingModel' and no accessible extension method 'OpenBookingModel' accepting a first argument of type 'UIScheduler' could be found
-//   private void DeleteBooking(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeleteBooking' and no accessible extension method 'DeleteBooking' accepting a first argument of type 'UIScheduler' could be found
 //   private void DisplaySearch()  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private bool FreeAppmtBlockSearched(object sender, OpusSearchBookingEventArgs e)  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private void SwitchPlanner_Click(object sender, System.EventArgs e)  --  CS0103: The name 'SetPlanner' does not exist in the current context
@@ -418,16 +417,6 @@ namespace OPUS.UI.Scheduler
 			_objUI.OpenBookingModel(frmScheduler);
 			_objUI.GetBookingModelDynamic();
 			IniInsertMenu();
-		}
-
-		private void DeleteBooking(object sender, System.EventArgs e)
-		{
-			// After deleting, the selection and blocking are cleared so no menu acts on the
-			// removed slot.
-			objUI.DeleteBooking(frmScheduler, (Booking)_selectedTimeSlot, _objUI.dsSchedulerBooking, false);
-			_selectedTimeSlot = null;
-			_appGrid.UnSelectBooking();
-			_appGrid.ResetBlocking();
 		}
 
 		private void DisplaySearch()

@@ -394,5 +394,15 @@ namespace OPUS.UI.Scheduler
 			PopulateBookings(true,true,false);
 			Cursor.Current = Cursors.Default;
 		}
+
+		private void DeleteBooking(object sender, System.EventArgs e)
+		{
+			// After deleting, the selection and blocking are cleared so no menu acts on the
+			// removed slot.
+			objUI.DeleteBooking(frmScheduler, (Booking)_selectedTimeSlot, _objUI.dsSchedulerBooking, false);
+			_selectedTimeSlot = null;
+			_appGrid.UnSelectBooking();
+			_appGrid.ResetBlocking();
+		}
 	}
 }

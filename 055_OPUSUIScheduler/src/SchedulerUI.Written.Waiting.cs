@@ -12,7 +12,6 @@ namespace OPUS.UI.Scheduler
         private void WireFormWaiting()
         {
             frmScheduler f = frmScheduler;
-            f.PopupTimeSlotMenu += PopupTimeSlotMenu;
             f.ToolBar_ButtonClick += ToolBar_ButtonClick;
             f.RepeatPreBlock += RepeatPreBlock;
             f.OpenNewBooking += OpenNewBooking;
@@ -34,7 +33,6 @@ namespace OPUS.UI.Scheduler
             f.DeletePreBlockSerie += DeletePreblockSerie_Click;
             f.SwitchPlanner += SwitchPlanner_Click;
             f.SearchFreeBlock += SearchFreeBlock;
-            f.DeleteBooking += DeleteBooking;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
             f.MovePatient += MovePatient;
             f.MoveClinic += MoveClinic;

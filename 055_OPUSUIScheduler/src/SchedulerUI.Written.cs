@@ -153,6 +153,8 @@ namespace OPUS.UI.Scheduler
             f.SchemaBatch_MouseDown += lstSchemaBatch_MouseDown;
             f.ToDay_Click += mnuToDay_Click;
             f.OpenPlannerNote += OpenPlannerNote;
+            f.PopupTimeSlotMenu += PopupTimeSlotMenu;
+            f.DeleteBooking += DeleteBooking;
             _objUI.FindBooking += FindBooking;
             frmScheduler.Closed += delegate
             {

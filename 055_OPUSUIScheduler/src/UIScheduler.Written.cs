@@ -266,6 +266,17 @@ namespace OPUS.UI.Scheduler
         }
 
         /// <summary>
+        /// The same check where the caller (SchedulerUI.bookingMI_Click) names the audit event by its number (9908): the
+        /// event whose name carries that number (E9908_...).
+        /// </summary>
+        internal bool AddressProtectionLogin(byte addressProtection, int actorID, AuditTable auditTable, AuditType auditType, int auditEventNo, string text)
+        {
+            string name = Array.Find(Enum.GetNames(typeof(AuditEvent)), n => n.StartsWith("E" + auditEventNo + "_"));
+            AuditEvent auditEvent = name != null ? (AuditEvent)Enum.Parse(typeof(AuditEvent), name) : (AuditEvent)auditEventNo;
+            return AddressProtectionLogin(addressProtection, actorID, auditTable, auditType, auditEvent, text);
+        }
+
+        /// <summary>
         /// Saves a waiting-list set (ghost bookings, their periods, treatment links and history; SetToWaitingList's
         /// DSGhostBooking) through the scheduler service, as SchedulerUI saves its waiting list.
         /// </summary>

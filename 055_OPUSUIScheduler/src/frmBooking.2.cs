@@ -873,5 +873,27 @@ namespace OPUS.UI.Scheduler
                 }
             }
         }
+
+        private void cmdDelete_Click(object sender, System.EventArgs e)
+        {
+            this.Delete();
+        }
+
+        private void Delete()
+        {
+            try
+            {
+                if (objUI.DeleteBooking(this, _booking, _dsBooking, false))
+                {
+                    this.SetModified(false);
+                    this.DialogResult = DialogResult.OK;
+                    this.Close();
+                }
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
     }
 }

@@ -454,6 +454,7 @@ namespace OPUS.UI.Scheduler
             this.cmdDelete.Size = new System.Drawing.Size(32, 32);
             this.cmdDelete.TabIndex = 17;
             this.cmdDelete.UseVisualStyleBackColor = false;
+            this.cmdDelete.Click += new System.EventHandler(this.cmdDelete_Click);
             // 
             // cmdCancel
             // 

@@ -6,8 +6,6 @@ namespace OPUS.UI.Scheduler
     {
         private void WaitingHandlers_frmBooking_7_cs()
         {
-            // frmBooking.7.cs line 457
-            this.cmdDelete.Click += new System.EventHandler(this.cmdDelete_Click);
             // frmBooking.7.cs line 551
             this.cmdWaitinglist.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // frmBooking.7.cs line 562

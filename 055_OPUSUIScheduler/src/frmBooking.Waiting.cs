@@ -1,7 +1,5 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from the frmBooking pieces; each member with its first error:
-//   private void cmdDelete_Click(object sender, System.EventArgs e) (frmBooking.2.cs)  --  CS0103: The name Delete does not exist in the current context (Delete waits)
-//   private void Delete() (frmBooking.2.cs)  --  CS1061: UIScheduler does not contain a definition for DeleteBooking
 //   private void cmdGetPatient_Click(object sender, System.EventArgs e) (frmBooking.2.cs)  --  CS0103: The name cmdWaitingListClick does not exist in the current context (the list buttons wait)
 //   private void cmdWaitingListClick() (frmBooking.4.cs)  --  CS1061: UIScheduler does not contain a definition for OpenListWaitingList
 //   private void cmdCancelledClick() (frmBooking.4.cs)  --  CS1061: UIScheduler does not contain a definition for OpenListWaitingList
@@ -36,29 +34,7 @@ namespace OPUS.UI.Scheduler
     internal partial class frmBooking
     {
         // moved from frmBooking.2.cs line 438
-        private void cmdDelete_Click(object sender, System.EventArgs e)
-        {
-            this.Delete();
-        }
-
         // moved from frmBooking.2.cs line 443
-        private void Delete()
-        {
-            try
-            {
-                if (objUI.DeleteBooking(this, _booking, _dsBooking, false))
-                {
-                    this.SetModified(false);
-                    this.DialogResult = DialogResult.OK;
-                    this.Close();
-                }
-            }
-            catch (Exception ex)
-            {
-                this.HandleError(ex);
-            }
-        }
-
         // moved from frmBooking.2.cs line 823
         private void cmdGetPatient_Click(object sender, System.EventArgs e)
         {

@@ -631,5 +631,166 @@ namespace OPUS.UI.Scheduler
 			this.toolStripButtonNextView.ToolTipText = string.Format(Functions.GetRightText(Properties.Resources.frmScheduler_toolStripButtonNextView_Text), dayCount).Replace("  ", " ");
 		}
 		#endregion
+
+		private void mnuDeleteWorkingHour_Click(object sender, EventArgs e)
+		{
+			try
+			{
+				// DeleteWorkingHour takes a collection, so the single selected slot is wrapped in
+				// a one-item TimeSlots.
+				TimeSlots workingHour = new TimeSlots();
+				workingHour.Add(_selectedTimeSlot);
+				_objUI.DeleteWorkingHour(this, workingHour, _objUI.dsWorkPeriod, true);
+			}
+			catch (Exception ex)
+			{
+				HandleError(ex);
+			}
+		}
+
+		private void mnuAbsent_Click(object sender, System.EventArgs e)
+		{
+			try
+			{
+				// Nothing changes unless the user confirms the cancel dialog with OK.
+				frmCancelBooking frm = new frmCancelBooking((Booking)_selectedTimeSlot, frmCancelBooking.eCancelBookingMode.Absentee, _objUI);
+				if (frm.ShowDialog() == DialogResult.OK)
+				{
+					// The status is read before it is overwritten. The checks below rely on it to
+					// tell a fresh cancellation from one that was already cancelled.
+					eBookingStatus oldStatus = ((Booking)_selectedTimeSlot).Status;
+					// state telling that the booking has status canceled
+					((Booking)_selectedTimeSlot).Status = eBookingStatus.Canceled;
+					((Booking)_selectedTimeSlot).QuickCallSystem = false;
+
+					// Each treatment keeps its dental record link in OldRecord_ID and has the live
+					// link cleared, so the cancelled booking no longer points at the record.
+					foreach (Treatment viewTreatment in ((Booking)_selectedTimeSlot).Treatments)
+					{
+						viewTreatment.OldRecord_ID = viewTreatment.DentalRecord_ID;
+						viewTreatment.DentalRecord_ID = null;
+					}
+
+					// Delete the SMS Associated with this appointment's booking if it is not sent.
+					OpusGlobal.Instance().MainWebService.DeleteSMSByBookingIDToSource(((Booking)_selectedTimeSlot).BookingID, true);
+
+					// The waiting list cleanup and the re-listing below run only on the first
+					// cancellation. Cancelling an already cancelled booking does not touch the
+					// waiting list again.
+					if (oldStatus != eBookingStatus.Canceled)
+					{
+						OpusGlobal.Instance().SchedulerWebService.DeleteQuickCallSystemFromWaitingListByBookingID(((Booking)_selectedTimeSlot).BookingID, false);
+					}
+
+					ArrayList listSave = new ArrayList();
+					listSave.Add((Booking)_selectedTimeSlot);
+
+					// The booking goes back onto the waiting list only when the save reports
+					// success.
+					if (_objUI.SaveBooking(this, listSave, null, false, false, false, _objUI.dsSchedulerBooking, true, true, false, false))
+					{
+						if (oldStatus != eBookingStatus.Canceled)
+						{
+							_objUI.SetToWaitingList(((Booking)_selectedTimeSlot).BookingID, eWatchList.WaitingList, false, "", _objUI.dsSchedulerBooking);
+						}
+					}
+					// Refreshes even when the save fails, so the grid shows what is actually
+					// stored.
+					Form_Refresh(this, new EventArgs());
+				}
+			}
+			catch (Exception ex)
+			{
+				HandleError(ex);
+			}
+		}
+
+		private void printBooking()
+		{
+			// Hent booking som skal printes
+			Booking selectedBooking = (Booking)_selectedTimeSlot;
+
+			// Stops before any texts are loaded or anything is printed when the address protection
+			// login is refused. The audit text records the patient ID.
+			if (!_objUI.AddressProtectionLogin(selectedBooking.Patient.AddressProtection, selectedBooking.Patient.ActorID, AuditTable.PatientRecall, AuditType.Event, AuditEvent.E9908_PatientRecallPrintCode6_7, "PatientID " + selectedBooking.Patient.ActorID + " recall print with code 6/7"))
+				return;
+
+			DataSet dsCompanyDS = null;
+			DataSet bussinesDS = OpusGlobal.Instance().MainWebService.GetBusinessByID(selectedBooking.BusinessID);
+			// Businesses with company-specific report texts, and the Dalnovik build for Denmark,
+			// load texts for their own business license. Everyone else loads the shared set stored
+			// under license 0.
+			if (OpusGlobal.Instance().ActiveBusiness.UseCompanySpecificReportTexts || (((OpusGlobal.Instance().App.MinorType == MinorApplicationType.Dalnovik) &&
+																											((OpusGlobal.Instance().App.Country == OpusCountry.DK)))))
+			{
+				dsCompanyDS = OpusGlobal.Instance().MainWebService.GetReportTexts((int)bussinesDS.Tables[0].Rows[0]["BusinessLicenseID"], 101);
+			}
+			else
+			{
+				dsCompanyDS = OpusGlobal.Instance().MainWebService.GetReportTexts(0, 101);
+			}
+
+			DataDynamics.ActiveReports.ActiveReport report = null;
+
+			// Prefers the row whose RID equals this business's license ID. If no row matches, the
+			// fallback below takes the first row of whatever set was loaded.
+			string header = dsCompanyDS.Tables[0].AsEnumerable()
+								  .Where(myRow => myRow.Field<int>("RID") == (int)bussinesDS.Tables[0].Rows[0]["BusinessLicenseID"])
+								  .Select(myRow => myRow.Field<string>("Overskrift"))
+								  .FirstOrDefault();
+			// A null here means no row matched the license, or the matching row has a null
+			// heading. The fallback can still give null when the table is empty.
+			if (header == null)
+				header = dsCompanyDS.Tables[0].AsEnumerable()
+								  .Select(myRow => myRow.Field<string>("Overskrift"))
+								  .FirstOrDefault();
+
+			// Chosen the same way as the header, but from the Tekst column.
+			string footer = dsCompanyDS.Tables[0].AsEnumerable()
+								  .Where(myRow => myRow.Field<int>("RID") == (int)bussinesDS.Tables[0].Rows[0]["BusinessLicenseID"])
+								  .Select(myRow => myRow.Field<string>("Tekst"))
+								  .FirstOrDefault();
+			if (footer == null)
+				footer = dsCompanyDS.Tables[0].AsEnumerable()
+								  .Select(myRow => myRow.Field<string>("Tekst"))
+								  .FirstOrDefault();
+
+			// The recall card query takes a list, so the single selected booking is wrapped in a
+			// one-element list.
+			List<long> bookingIDs = new List<long> { selectedBooking.BookingID };
+			DataSet bookings = OpusGlobal.Instance().SchedulerWebService.GetBookingsForRecallCard(bookingIDs);
+
+			// The mini appointment card and the full recall card get the same booking data, header
+			// and footer. The print setting decides which layout is built.
+			if (PrintUI.PrintMiniAppmtCard() == true)
+			{
+				PerformanceLogger.Instance.LogPerformance("Prepare rapport - mini card", "Start", "printBooking");
+				report = new OPUS.UI.Scheduler.Reports.rptMiniAppmtCard(bookings, header, footer);
+			}
+			else
+			{
+				PerformanceLogger.Instance.LogPerformance("Prepare rapport", "Start", "printBooking");
+				report = new OPUS.UI.Scheduler.Reports.rptRecallCard(bookings, "Booking", false, false, header, footer);
+			}
+			PerformanceLogger.Instance.LogPerformance("Print", "Start", "printBooking");
+			// Fremstil udskrift
+			PrintUI.PrintReport(report,PrintType.AppointmentCard);
+			PerformanceLogger.Instance.LogPerformance("Print", "End", "printBooking");
+		}
+
+		private void mnuPrint_Click(object sender, System.EventArgs e)
+		{
+			try
+			{
+				// Each feature start is paired with FeatureEnded after the print completes.
+				PerformanceLogger.Instance.FeatureStarted("Scheduler - print apointment note", "mnuPrint_Click");
+				printBooking();
+				PerformanceLogger.Instance.FeatureEnded("mnuPrint_Click");
+			}
+			catch (Exception ex)
+			{
+				HandleError(ex);
+			}
+		}
 	}
 }

@@ -284,6 +284,7 @@ namespace OPUS.UI.Scheduler
             this.mnuPrint.ItemData = 0;
             this.mnuPrint.Parent = null;
             this.mnuPrint.Text = "Print";
+            this.mnuPrint.Click += new System.EventHandler(this.mnuPrint_Click);
             // 
             // mnuPrintAbsentee
             // 
@@ -422,6 +423,7 @@ namespace OPUS.UI.Scheduler
             // 
             this.mnuAbsent.Index = 21;
             this.mnuAbsent.Text = "Absent";
+            this.mnuAbsent.Click += new System.EventHandler(this.mnuAbsent_Click);
             // 
             // mnuSeparator5
             // 
@@ -1554,6 +1556,7 @@ namespace OPUS.UI.Scheduler
             this.mnuDeleteWorkingHour.ItemData = 0;
             this.mnuDeleteWorkingHour.Parent = null;
             this.mnuDeleteWorkingHour.Text = "Delete";
+            this.mnuDeleteWorkingHour.Click += new System.EventHandler(this.mnuDeleteWorkingHour_Click);
             // 
             // mnuWorkingHourAcceptRecall
             // 

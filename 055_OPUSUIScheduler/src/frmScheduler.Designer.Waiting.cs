@@ -6,16 +6,10 @@ namespace OPUS.UI.Scheduler
     {
         private void WaitingHandlers_frmScheduler_4_cs()
         {
-            // frmScheduler.4.cs line 287
-            this.mnuPrint.Click += new System.EventHandler(this.mnuPrint_Click);
-            // frmScheduler.4.cs line 426
-            this.mnuAbsent.Click += new System.EventHandler(this.mnuAbsent_Click);
             // frmScheduler.4.cs line 442
             this.mnuPatientArrived.Click += new System.EventHandler(this.mnuPatientArrived_Click);
             // frmScheduler.4.cs line 725
             this.btnPublishToWeb.Click += new System.EventHandler(this.btnPublishToWeb_Click);
-            // frmScheduler.4.cs line 1561
-            this.mnuDeleteWorkingHour.Click += new System.EventHandler(this.mnuDeleteWorkingHour_Click);
         }
     }
 }

@@ -118,7 +118,9 @@ namespace OPUS.Main
         Working = Active,
         ValidSms = Active,
         SMS_Ok = Active,
-        Ready = Active
+        Ready = Active,
+        // 055's SchedulerUI rebuilds a resized booking's reminders while the SMS service is online: the active state.
+        SMSonline = Active
     }
 
     /// <summary>

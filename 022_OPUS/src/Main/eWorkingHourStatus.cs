@@ -18,6 +18,10 @@ namespace OPUS.Main
         Ok = Active,
         // The employee's day view (055 EmpDayUI) shows the working hours in force under this name, where the
         // appointment book's own load (SchedulerUI.PopulateBookings) passes Active.
-        Practice = Active
+        Practice = Active,
+        // 055's SchedulerUI: the book's shown work periods (loaded as Active) are the planned ones its menu may move,
+        // and the existing working hours a moved one is checked against.
+        Planned = Active,
+        ExistingWorkingHour = Active
     }
 }

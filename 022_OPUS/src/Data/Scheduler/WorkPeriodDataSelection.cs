@@ -15,6 +15,8 @@ namespace OPUS.Data.Scheduler
         PeriodSortableAll = BasicData,
         CommentSortableAll = BasicData,
         // 055's UIScheduler.DeleteWorkingHour reads one work period by its ID: the rows alone.
-        WORKPERIOD = BasicData
+        WORKPERIOD = BasicData,
+        // 055's SchedulerUI.CompleteWorkingHourMovement reads the day's work periods: the rows alone.
+        Normal = BasicData
     }
 }
