@@ -252,5 +252,341 @@ namespace OPUS.UI.Scheduler
                 }
             }
         }
+
+        /// <summary>
+        /// DragCompleted
+        /// </summary>
+        private void DragCompleted(object sender, OpusAppDropEventArgs e)
+        {
+            if (e.DragType == DragType.dtBooking)
+            {
+                // check for bookings in the past from original
+                if (e.OriginalTimeSlot != null && e.OriginalTimeSlot.Date.Date < DateTime.Today.Date)
+                {
+                    UserMessage.ShowInformation(Properties.Resources.frmScheduler_ChangeBookingPassedDate);
+                    CancelMovement();
+                    return;
+                }
+
+                // check for bookings in the past to new date
+                if (e.DroppedTimeSlot != null && e.DroppedTimeSlot.Date.Date < DateTime.Today.Date)
+                {
+                    UserMessage.ShowInformation(Properties.Resources.frmScheduler_ChangeBookingPassedDate);
+                    CancelMovement();
+                    return;
+                }
+
+                // This repeats the move-all target check from DragOver, because the drop cell can
+                // differ from the last cell checked.
+                if (_moveAll && e.OriginalTimeSlot is Booking)
+                {
+                    var booking = (Booking)e.OriginalTimeSlot;
+
+                    var differentResource = (booking.Resource != null && e.DroppedOnCell.Resource != null && e.DroppedOnCell.Resource.ID != booking.Resource.ID);
+                    var differentUser = !differentResource && booking.RespEmployeeID > 0 && !ColumnHasEmployee(_appGrid.Columns[e.DroppedOnCell.Col], booking.RespEmployeeID);
+
+                    if (differentResource || differentUser)
+                    {
+                        CancelMovement();
+                        return;
+                    }
+                }
+
+                if ((e.OriginalTimeSlot == null && e.DroppedTimeSlot is Booking)
+                    || (e.OriginalTimeSlot != null && e.OriginalTimeSlot is Booking))
+                {
+                    // A drop that the scheduler created itself, with no original slot, is treated
+                    // as its own original so CompleteMovement has one to work from.
+                    if (e.DroppedTimeSlot.ChangeOrigin == TimeSlot.ChangeRequester.Scheduler
+                        && e.OriginalTimeSlot == null)
+                    {
+
+                        e.OriginalTimeSlot = e.DroppedTimeSlot;
+                    }
+                    this.CompleteMovement(sender, e);
+                }
+                else if (e.OriginalTimeSlot is WorkingHour)
+                {
+                    this.CompleteWorkingHourMovement(sender, e);
+                }
+            }
+            else if (e.DragType == DragType.dtSizeN || e.DragType == DragType.dtSizeS) //size-strech
+            {
+                if (e.OriginalTimeSlot is Booking)
+                {
+                    ArrayList timeSlotList = new ArrayList();
+                    // A resize keeps the booking and only changes its length, so the dropped slot
+                    // is saved as it is.
+                    var droppedBooking = (Booking)e.DroppedTimeSlot;
+                    timeSlotList.Add(e.DroppedTimeSlot);
+
+                    objUI.SaveBooking(this.frmScheduler, timeSlotList, null, false, false, false, _objUI.dsSchedulerBooking, true, true, false, false);
+
+                    // The bookings are reloaded before the IDs are read so the dataset reflects
+                    // the save.
+                    PopulateBookings(true, true, false);
+
+                    long bookingID = droppedBooking.BookingID;
+                    
+                    //getting last bookingId
+                    foreach (DataRow row in _objUI.dsSchedulerBooking.Tables["Booking"].Rows)
+                    {
+                        // A row whose current BookingID differs from its original version got a
+                        // new ID when saved. The last such row in the table gives the ID used for
+                        // the reminders.
+                        if ((int)row["BookingID"] != (int)row["BookingID", DataRowVersion.Original])
+                        {
+                            bookingID = (int)row["BookingID"];
+                        }
+                    }
+                    OPUS.UI.Main.SMS objectSMS = new OPUS.UI.Main.SMS();
+                    var newTimeSlots = new ArrayList();
+
+                    // SMS reminders are rebuilt only when the SMS service reports online.
+                    if (objectSMS.TestSMS() == SMS_State.SMSonline)
+                    {
+                        // The existing SMS rows of the resized booking are read first. Their IDs
+                        // are reused so that existing reminders are updated and not duplicated.
+                        var originalToken = objectSMS.GetSMSByBookingID(droppedBooking.BookingID);
+
+                        newTimeSlots = objectSMS.SetupSMSBooking(bookingID, droppedBooking.Patient.ActorID, droppedBooking.RespEmployeeID, droppedBooking.BusinessID, droppedBooking.Date, droppedBooking.EndDate, 0, null);
+
+                        if (newTimeSlots.Count != 0)
+                        {
+                            foreach (DataSMS newDataSMS in newTimeSlots)
+                            {
+                                if (newDataSMS.SMSDirty)
+                                {
+                                    int intTempSMSID = 0;
+
+                                    foreach (DataRow row in originalToken.Tables["SMS"].Rows)
+                                    {
+                                        // Rows are matched by SMS type. Only a positive stored
+                                        // SMSID leads to an update; otherwise the reminder gets ID
+                                        // 0.
+                                        if ((SMS_Type)row["Type"] == newDataSMS.SMSType)
+                                        {
+                                            int.TryParse(row["SMSID"].ToString(), out intTempSMSID);
+                                            newDataSMS.SMSID = intTempSMSID;
+                                            if(intTempSMSID > 0)
+                                                objectSMS.UpdateSMS(originalToken.Clone(), newDataSMS);
+                                        }
+                                    }
+                                    // When the old booking had no SMS rows, each new reminder is
+                                    // written with ID 0 and marked clean afterwards.
+                                    if (originalToken.Tables["SMS"].Rows.Count == 0)
+                                    {
+                                        newDataSMS.SMSID = intTempSMSID;
+                                        objectSMS.UpdateSMS(originalToken.Clone(), newDataSMS);
+                                        newDataSMS.SMSDirty = false;
+                                    }
+                                }
+                            }
+                        }
+                    }
+                }
+                else if (e.OriginalTimeSlot is WorkingHour)
+                {
+                    ArrayList timeSlotList = new ArrayList();
+                    timeSlotList.Add(e.DroppedTimeSlot);
+
+                    // Resized working hours are saved directly. Unlike bookings, they carry no
+                    // reminders.
+                    objUI.SaveWorkingHour(this.frmScheduler, timeSlotList, _objUI.dsWorkPeriod);
+
+                    PopulateBookings(true, true, false);
+                }
+            }
+        }
+
+        /// <summary>
+        /// DragOutsideCompleted
+        /// </summary>
+        private void DragOutsideCompleted(object sender, OpusAppDropEventArgs e)
+        {
+            // A drop outside the grid counts only when it landed on an initialized cell. Otherwise
+            // the move is undone.
+            if (e.DroppedOnCell.Initialized)
+            {
+                if (e.OriginalTimeSlot is Booking)
+                {
+                    if (_moveAll)
+                    {
+                        var booking = (Booking)e.OriginalTimeSlot;
+
+                        var differentResource = (booking.Resource != null && e.DroppedOnCell.Resource != null && e.DroppedOnCell.Resource.ID != booking.Resource.ID);
+                        var differentUser = !differentResource && booking.RespEmployeeID > 0 && !ColumnHasEmployee(_appGrid.Columns[e.DroppedOnCell.Col], booking.RespEmployeeID);
+
+                        if (differentResource || differentUser)
+                        {
+                            this.CancelMovement();
+                            return;
+                        }
+                    }
+
+                    // The drop takes the date and time of the target cell with seconds set to 0,
+                    // for example a cell at 14:30 on the given day gives 14:30:00.
+                    e.DroppedTimeSlot.Date = new DateTime(
+                                                            e.DroppedOnCell.Date.Year,
+                                                            e.DroppedOnCell.Date.Month,
+                                                            e.DroppedOnCell.Date.Day,
+                                                            e.DroppedOnCell.Time.Hours,
+                                                            e.DroppedOnCell.Time.Minutes,
+                                                            0
+                                                        );
+                    e.DroppedTimeSlot.Col = e.DroppedOnCell.Col;
+                    e.DroppedTimeSlot.Resource = e.DroppedOnCell.Resource;
+                    this.CompleteMovement(sender, e);
+                    // CancelMovement runs after a completed outside move as well as on refusal, so
+                    // the drag state is always cleared on this path.
+                    this.CancelMovement();
+                }
+                else if (e.OriginalTimeSlot is WorkingHour)
+                {
+                    this.CompleteWorkingHourMovement(sender, e);
+                    this.CancelMovement();
+                }
+            }
+            else
+            {
+                this.CancelMovement();
+            }
+
+            _appGrid.Refresh();
+        }
+
+        private void CompleteWorkingHourMovement(object sender, OpusAppDropEventArgs e)
+        {
+            
+            var workingHourOrginal = (WorkingHour)e.OriginalTimeSlot;
+
+            // The same cell-to-date rule as for bookings applies here: date and time come from the
+            // drop cell, seconds are 0.
+            e.DroppedTimeSlot.Date = new DateTime(
+                                                        e.DroppedOnCell.Date.Year,
+                                                        e.DroppedOnCell.Date.Month,
+                                                        e.DroppedOnCell.Date.Day,
+                                                        e.DroppedOnCell.Time.Hours,
+                                                        e.DroppedOnCell.Time.Minutes,
+                                                        0
+                                                    );
+            var workingHourDropped = (WorkingHour)e.DroppedTimeSlot;
+
+            // A drop that is not all-day saves just the dragged working hour.
+            if (!e.IsAllDay)
+            {
+                ArrayList timeSlotList = new ArrayList();
+                timeSlotList.Add(workingHourDropped);
+
+                objUI.SaveWorkingHour(this.frmScheduler, timeSlotList, _objUI.dsWorkPeriod);
+            }
+            else
+            {
+                // **** All day only applies for personal schedule
+
+                var workperiods = OpusGlobal.Instance().SchedulerWebService.GetWorkPeriodDynamic(
+                                        WorkPeriodDataSelection.Normal,
+                                        e.OriginalColumn.Date,
+                                        e.OriginalColumn.Date,
+                                        OpusGlobal.Instance().ActiveEmployee.ActorID.ToString(),
+                                        e.OriginalColumn.Resource.ID.ToString(),
+                                        0
+                                    );
+
+                var validTimeSlotsFromUX = objUI.ConvertDataToWorkingHours(workperiods, this.frmScheduler.opusAppGrid.Columns, true, true, eWorkingHourStatus.ExistingWorkingHour, this.frmScheduler);
+                // The fetched periods are merged and accepted so they count as unchanged, and only
+                // the edits below are saved as changes.
+                objUI.dsWorkPeriod.Merge(workperiods);
+                objUI.dsWorkPeriod.AcceptChanges();
+
+                var workingHoursToPersist = new ArrayList();
+
+                foreach (TimeSlot ts in validTimeSlotsFromUX)
+                {
+                    if (ts is WorkingHour)
+                    {
+                        var wh = (WorkingHour)ts;
+                        // Only working hours with a positive ID, meaning stored ones, are moved.
+                        // Each one gets the day, hour, minute and resource of the selection start
+                        // cell.
+                        if (wh.ID > 0)
+                        {
+                            var destinationDate = _appGrid.Columns[_appGrid.SelStartCell.Col].Date;
+
+                            wh.Date = new DateTime(destinationDate.Year, destinationDate.Month, destinationDate.Day, _appGrid.SelStartCell.Hour, _appGrid.SelStartCell.Minute, 0);
+                            wh.Resource = _appGrid.Columns[_appGrid.SelStartCell.Col].Resource;
+                            workingHoursToPersist.Add(wh);
+                        }
+                    }
+                }
+
+                objUI.SaveWorkingHour(this.frmScheduler, workingHoursToPersist, _objUI.dsWorkPeriod);
+            }
+
+            // The form is refreshed after either path so the grid shows the saved periods.
+            this.RefreshForm(sender, e);
+        }
+
+        /// <summary>
+        /// These are the SMS types that are recreated for a moved booking. A new list is returned
+        /// on each call, so callers may change it.
+        /// </summary>
+        private static List<int> GetSmsTypesInNewBookings()
+        {
+            return new List<int>
+            {
+                (int) SMS_Type.FirstReminder, (int) SMS_Type.SecondReminder, (int) SMS_Type.ThirdReminder,
+                (int) SMS_Type.NewAppointment, (int) SMS_Type.VoucherReminder
+            };
+        }
+
+        private static void UpdateMovedBookingsBatchHistory(Booking originalBooking, long _newBookingID, DeliveryMessageType originalDeliveryMessageType)
+        {
+            // The notification links of the original booking are loaded before anything is written
+            // for the new ID.
+            var tempLnkBookingNotification = OpusGlobal.Instance().SchedulerWebService.GetLnkBookingNotificationRecallCard(originalBooking.BookingID); 
+
+            if (tempLnkBookingNotification.Tables["lnkBookingNotification"].Rows.Count > 0)
+            {
+                // The delivery type is a bit set. Each channel that is present marks its error
+                // column "OK" on the first link row only.
+                var callingCard = ((int)originalDeliveryMessageType & (int)DeliveryMessageType.CallingCard) > 0;
+                var txtString = ((int)originalDeliveryMessageType & (int)DeliveryMessageType.Email) > 0;
+                var SMSString = ((int)originalDeliveryMessageType & (int)DeliveryMessageType.SMS) > 0;
+                
+                // The links are written back only when at least one of the three channels is set.
+                if (callingCard || txtString || SMSString)
+                {
+                    if (callingCard)
+                    {
+                        tempLnkBookingNotification.Tables["lnkBookingNotification"].Rows[0]["CallingCardError"] = "OK";
+                    }
+                    if (txtString)
+                    {
+                        tempLnkBookingNotification.Tables["lnkBookingNotification"].Rows[0]["EmailError"] = "OK";
+                    }
+                    if (SMSString)
+                    {
+                        tempLnkBookingNotification.Tables["lnkBookingNotification"].Rows[0]["SMSError"] = "OK";
+                    }
+                    OpusGlobal.Instance().SchedulerWebService.UpdateLnkBookingNotification(tempLnkBookingNotification);
+                }
+            }
+
+            // DataSet.Clone copies the table schema without rows, so only the links added below
+            // are sent in the second update.
+            var newLnkBookingNotification = tempLnkBookingNotification.Clone();
+            // -1 is used only when there are no link rows, and in that case no row is added.
+            int curAppointmentNotificationBatch_ID = -1;
+
+            foreach (DataRow dr in tempLnkBookingNotification.Tables["lnkBookingNotification"].Rows)
+            {
+                curAppointmentNotificationBatch_ID = int.Parse(dr["AppointmentNotificationBatch_ID"].ToString());
+                // Every notification batch of the original booking is linked to the new booking
+                // ID. The three null columns and the final 0 follow the table's column order.
+                newLnkBookingNotification.Tables["lnkBookingNotification"].Rows.Add(new object[] { _newBookingID, curAppointmentNotificationBatch_ID, null, null, null, 0 });
+            }
+            OpusGlobal.Instance().SchedulerWebService.UpdateLnkBookingNotification(newLnkBookingNotification);
+        }
     }
 }

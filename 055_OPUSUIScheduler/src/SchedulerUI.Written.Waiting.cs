@@ -20,8 +20,6 @@ namespace OPUS.UI.Scheduler
             f.Planner_Changed += Planner_Changed;
             f.Form_KeyUp += Form_KeyUp;
             f.ActivatePatient += ActivatePatient;
-            f.DragCompleted += DragCompleted;
-            f.DragOutsideCompleted += DragOutsideCompleted;
             f.GridSelectionChanged += GridSelectionChanged;
             f.DoubleClickInGridArea += DoubleClickInGridArea;
             f.CreateOrDeleteThankYouForVisitingSms += CreateOrDeleteThankYouForVisitingSms;

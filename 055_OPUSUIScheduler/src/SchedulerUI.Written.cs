@@ -4,6 +4,7 @@
 // the grid's Ctrl+E makes a SchedulerUI() and changes its date, and the pieces read and set the fields below.
 // frmScheduler hands each user action on through its events; the constructor subscribes the built handlers to them and fills the grid.
 using System;
+using System.Collections;
 using System.Data;
 using System.Drawing;
 using System.Windows.Forms;
@@ -155,6 +156,8 @@ namespace OPUS.UI.Scheduler
             f.OpenPlannerNote += OpenPlannerNote;
             f.PopupTimeSlotMenu += PopupTimeSlotMenu;
             f.DeleteBooking += DeleteBooking;
+            f.DragCompleted += DragCompleted;
+            f.DragOutsideCompleted += DragOutsideCompleted;
             _objUI.FindBooking += FindBooking;
             frmScheduler.Closed += delegate
             {
@@ -172,6 +175,74 @@ namespace OPUS.UI.Scheduler
         private void RefreshForm(object sender, EventArgs e)
         {
             PopulateGrid(true, true, false);
+        }
+        /// <summary>
+        /// Written from its callers (DragCompleted, DragOutsideCompleted): saves a booking dropped on a new time, day or
+        /// resource. The dropped booking's periods follow its new start, keeping their gaps. A move asked for by the
+        /// patient or by the clinic (the booking menu's move commands) keeps the old booking, marked moved, in the history
+        /// and books the dropped one as a new booking with a history row from the old one (SaveBooking's booking history);
+        /// its record links go with the new booking, and the notices (calling card, e-mail, SMS) sent for the old booking
+        /// are linked to the new one. Any other move (a wrong booking, a drag in the grid) moves the booking itself.
+        /// The book is reloaded afterwards; a move that the double-booking check refuses leaves the old booking as it was.
+        /// </summary>
+        private void CompleteMovement(object sender, OpusAppDropEventArgs e)
+        {
+            Booking original = (Booking)e.OriginalTimeSlot;
+            Booking dropped = (Booking)e.DroppedTimeSlot;
+
+            if (dropped.Periods.Count > 0)
+            {
+                int first = int.MaxValue;
+                foreach (Period period in dropped.Periods)
+                    first = Math.Min(first, period.RowStart);
+                int delta = dropped.RowStart - first;
+                foreach (Period period in dropped.Periods)
+                {
+                    period.RowStart += delta;
+                    period.RowEnd += delta;
+                }
+            }
+
+            ArrayList bookings = new ArrayList();
+            ArrayList history = null;
+            bool keepHistory = (_movingPatient || _movingClinic) && original != dropped && original.BookingID > 0;
+            eBookingStatus originalStatus = original.Status;
+            if (keepHistory)
+            {
+                original.Status = _movingPatient ? eBookingStatus.MovedPatient : eBookingStatus.MovedClinic;
+                foreach (Treatment treatment in original.Treatments)
+                {
+                    treatment.OldRecord_ID = treatment.DentalRecord_ID;
+                    treatment.DentalRecord_ID = null;
+                }
+                dropped.OldBookingID = original.BookingID;
+                dropped.OriginalBookingID = original.OriginalBookingID ?? original.BookingID;
+                dropped.BookingID = 0;
+                dropped.Status = eBookingStatus.Active;
+                bookings.Add(original);
+                history = new ArrayList();
+                history.Add(new BookingHistory(original.TsBooking, DateTime.Now, -1, 0, original.BookingID, dropped.OriginalBookingID.Value,
+                    OpusGlobal.Instance().ActiveUser.UserID, "", _movingPatient,
+                    _movingPatient ? eBookingHistoryType.MovedPatient : eBookingHistoryType.MovedClinic));
+            }
+            bookings.Add(dropped);
+
+            DataSet dsBooking = _objUI.dsSchedulerBooking;
+            if (!_objUI.SaveBooking(frmScheduler, bookings, history, true, true, true, dsBooking, true, true, false, false))
+            {
+                original.Status = originalStatus;
+                CancelMovement();
+                return;
+            }
+
+            if (keepHistory && original.DeliveryMessageType != DeliveryMessageType.NotSet && dsBooking.Tables.Contains("BookingHistory"))
+            {
+                foreach (DataRow row in dsBooking.Tables["BookingHistory"].Select("OldBooking_ID = " + original.BookingID))
+                    if (row["NewBooking_ID"] != DBNull.Value && Convert.ToInt64(row["NewBooking_ID"]) > 0)
+                        UpdateMovedBookingsBatchHistory(original, Convert.ToInt64(row["NewBooking_ID"]), original.DeliveryMessageType);
+            }
+
+            PopulateBookings(true, true, false);
         }
     }
 }

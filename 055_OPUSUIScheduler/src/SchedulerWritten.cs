@@ -150,7 +150,9 @@ namespace OPUS.Main
         FallBack1 = 8,
         FallBack2 = 16,
         FallBack3 = 32,
-        FallBack4 = 64
+        FallBack4 = 64,
+        // SchedulerUI's moved-booking notices spell the SMS flag this way.
+        SMS = Sms
     }
 }
 

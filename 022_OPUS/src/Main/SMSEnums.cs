@@ -274,7 +274,14 @@ namespace OPUS.Main
         ThankYouForVisitingSms = POST_Booking,
         SalesOfferSMS = SalesOffer,
         // 055's frmPrintRecallCard fetches the supplier's recall SMS template under this name: the recall message.
-        PatientRecall = Recall
+        PatientRecall = Recall,
+        // 055's SchedulerUI (the reminders carried over to a moved booking): the three reminders and the message sent
+        // when a booking is made are the types above; a voucher reminder stands nowhere in the first commit: new.
+        FirstReminder = Reminder1,
+        SecondReminder = Reminder2,
+        ThirdReminder = Reminder3,
+        NewAppointment = Booking,
+        VoucherReminder = 20
     }
 
     [Serializable]
