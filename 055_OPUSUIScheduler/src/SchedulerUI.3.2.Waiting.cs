@@ -1,10 +1,9 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.3.2.cs; each member with its first error:
 //   private void HideControls(bool visible)  --  CS0117: 'PlannerSettings' does not contain a definition for 'UseClassicWorkHoursView'
-//   private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayIconsOnBooking' and no accessible extension method 'DisplayIconsOnBooking' accepting a first argument of type 'OpusAppGrid' could be found
+//   private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayIconsOnBooking' and no accessible extension method 'DisplayIconsOnBooking' accepting a first argument of type 'OpusAppGrid' could be found (are you missing a using directive or an assembly reference?)
 //   private void cmdProviderSetting_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerEmployee' and no accessible extension method 'OpenPlannerEmployee' accepting a first argument of type 'UIScheduler' could be found
 //   private void mnuPreBlock_Click(object sender, EventArgs e)  --  CS0103: The name 'NewPreblock' does not exist in the current context
-//   private void mnuPreDef_Click(object sender, EventArgs e)  --  CS0103: The name 'NewBooking' does not exist in the current context
 using System;
 using System.Data;
 using System.Drawing;
@@ -329,43 +328,5 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        /// <summary>
-        /// Click predefined booking type.
-        /// </summary>
-        /// <param name="sender"></param>
-        /// <param name="e"></param>
-        private void mnuPreDef_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpusMenuItem selected = (OpusMenuItem)sender;
-                // ItemData is inserted into the filter text. If no model matches, or no customer
-                // is selected, nothing happens.
-                DataRow[] drBookingModels = objUI.dsBookingModel.Tables["BookingModel"].Select("BookingModelID = " + selected.ItemData.ToString());
-                if (drBookingModels.Length > 0 && OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Customer))
-                {
-                    // Deceased patients cannot get new bookings. The warning is formatted with a
-                    // newline.
-                    if (OpusGlobal.Instance().ActiveCustomer.HasDeceased)
-                    {
-                        UserMessage.ShowWarning(string.Format(Properties.Resources.PatientIsDeceased_CantCreateBooking, Environment.NewLine));
-                        return;
-                    }
-                    DataRow selectedBookingModel = drBookingModels[0];
-                    string categoryGUID = "";
-                    // A null category becomes an empty GUID string. Duration and Description are
-                    // assumed to be non-null.
-                    if (selectedBookingModel["BookingCategory_GUID"] != DBNull.Value)
-                        categoryGUID = selectedBookingModel["BookingCategory_GUID"].ToString();
-
-                    bool autoInvoice = selected.AutoInvoice;
-                    NewBooking(sender, e, categoryGUID, Convert.ToInt32(selectedBookingModel["Duration"]), selectedBookingModel["Description"].ToString(), false, selectedBookingModel, autoInvoice);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
     }
 }

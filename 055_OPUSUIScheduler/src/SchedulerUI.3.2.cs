@@ -380,5 +380,44 @@ namespace OPUS.UI.Scheduler
             frmScheduler.mnuWorkingHourAcceptRecall.Checked = workingHour.AcceptRecall;
             return frmScheduler.cmnuWorkingHour;
         }
+
+        /// <summary>
+        /// Click predefined booking type.
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuPreDef_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpusMenuItem selected = (OpusMenuItem)sender;
+                // ItemData is inserted into the filter text. If no model matches, or no customer
+                // is selected, nothing happens.
+                DataRow[] drBookingModels = objUI.dsBookingModel.Tables["BookingModel"].Select("BookingModelID = " + selected.ItemData.ToString());
+                if (drBookingModels.Length > 0 && OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Customer))
+                {
+                    // Deceased patients cannot get new bookings. The warning is formatted with a
+                    // newline.
+                    if (OpusGlobal.Instance().ActiveCustomer.HasDeceased)
+                    {
+                        UserMessage.ShowWarning(string.Format(Properties.Resources.PatientIsDeceased_CantCreateBooking, Environment.NewLine));
+                        return;
+                    }
+                    DataRow selectedBookingModel = drBookingModels[0];
+                    string categoryGUID = "";
+                    // A null category becomes an empty GUID string. Duration and Description are
+                    // assumed to be non-null.
+                    if (selectedBookingModel["BookingCategory_GUID"] != DBNull.Value)
+                        categoryGUID = selectedBookingModel["BookingCategory_GUID"].ToString();
+
+                    bool autoInvoice = selected.AutoInvoice;
+                    NewBooking(sender, e, categoryGUID, Convert.ToInt32(selectedBookingModel["Duration"]), selectedBookingModel["Description"].ToString(), false, selectedBookingModel, autoInvoice);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

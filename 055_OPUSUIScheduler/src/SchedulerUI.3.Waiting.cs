@@ -3,7 +3,6 @@
 //   private string GetDeliveryTypeDescription(DeliveryMessageType deliveryMessageType)  --  CS0117: 'DeliveryMessageType' does not contain a definition for 'PrintInProcess'
 //   private void DeleteSMSPatientWithoutCustomerNo(Booking booking)  --  CS0117: 'SMS_Type' does not contain a definition for 'PatientReminder'
 //   private void SalesOfferSms(object sender, EventArgs e)  --  CS0117: 'SMS_State' does not contain a definition for 'Error'
-//   private void DeliverCallingCard(long originalBookingId, long newBookingId)  --  CS0246: The type or namespace name 'frmPrintRecallCard' could not be found
 //   private void UpdateQuickCallSystemBooking(int ghostBookingId, long newBookingID)  --  CS0117: 'BookingDataSelection' does not contain a definition for 'SchedulerBooking'
 using System;
 using System.Collections.Generic;
@@ -184,27 +183,6 @@ namespace OPUS.UI.Scheduler
             // This is set only after UpdateSMS returns, so a save that throws leaves the flag
             // unchanged.
             booking.HasSalesOfferSms = true;
-        }
-
-        /// <summary>
-        /// När tid som ej var besökt flyttas till ny tid i schemat, skall infomationen om att kallelse
-        /// skall skickas med.
-        /// </summary>
-        /// <param name="originalBookingId"></param>
-        /// <param name="newBookingId"></param>
-        private void DeliverCallingCard(long originalBookingId, long newBookingId)
-        {
-            DataSet dataSet = OpusGlobal.Instance().SchedulerWebService.GetLnkBookingNotificationRecallCard(originalBookingId);
-            DataTable table = dataSet.Tables["lnkBookingNotification"];
-            int newBookingNotificationBatchId;
-            // Nothing happens when the original booking has no notification link. Otherwise the
-            // highest AppointmentNotificationBatch_ID among its links is passed on together with
-            // both booking ids.
-            if (table.Rows.Count > 0)
-            {
-                newBookingNotificationBatchId = Convert.ToInt32(table.Compute("Max([AppointmentNotificationBatch_ID])", string.Empty));
-                new frmPrintRecallCard(newBookingId, originalBookingId, newBookingNotificationBatchId);
-            }
         }
 
         /// <summary>

@@ -279,5 +279,26 @@ namespace OPUS.UI.Scheduler
                 }
             }
         }
+
+        /// <summary>
+        /// När tid som ej var besökt flyttas till ny tid i schemat, skall infomationen om att kallelse
+        /// skall skickas med.
+        /// </summary>
+        /// <param name="originalBookingId"></param>
+        /// <param name="newBookingId"></param>
+        private void DeliverCallingCard(long originalBookingId, long newBookingId)
+        {
+            DataSet dataSet = OpusGlobal.Instance().SchedulerWebService.GetLnkBookingNotificationRecallCard(originalBookingId);
+            DataTable table = dataSet.Tables["lnkBookingNotification"];
+            int newBookingNotificationBatchId;
+            // Nothing happens when the original booking has no notification link. Otherwise the
+            // highest AppointmentNotificationBatch_ID among its links is passed on together with
+            // both booking ids.
+            if (table.Rows.Count > 0)
+            {
+                newBookingNotificationBatchId = Convert.ToInt32(table.Compute("Max([AppointmentNotificationBatch_ID])", string.Empty));
+                new frmPrintRecallCard(newBookingId, originalBookingId, newBookingNotificationBatchId);
+            }
+        }
     }
 }

@@ -1,15 +1,12 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.5.cs; each member with its first error:
-//   private void IniPlannerSettings(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'ColorToDisplay' and no accessible extension method 'ColorToDisplay' accepting a first argument of type 'OpusAppGrid' could be found
+//   private void IniPlannerSettings(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayPride' and no accessible extension method 'DisplayPride' accepting a first argument of type 'OpusAppGrid' could be found (are you missing a using directive or an assembly reference?)
 //   private void SetMenuStartEndTimes(object sender, EventArgs e)  --  CS0029: Cannot implicitly convert type 'System.DateTime' to 'int'
 //   private void Form_KeyUp(object sender, KeyEventArgs e)  --  CS0117: 'Permission' does not contain a definition for 'Money'
-//   private void Colour_Click(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayPride' and no accessible extension method 'DisplayPride' accepting a first argument of type 'OpusAppGrid' could be found
+//   private void Colour_Click(object sender, EventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'DisplayPride' and no accessible extension method 'DisplayPride' accepting a first argument of type 'OpusAppGrid' could be found (are you missing a using directive or an assembly reference?)
 //   public void ButtonPlanner_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerDialog' and no accessible extension method 'OpenPlannerDialog' accepting a first argument of type 'UIScheduler' could be found
 //   private void ActivatePatient(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'ActivatePatient' and no accessible extension method 'ActivatePatient' accepting a first argument of type 'UIScheduler' could be found
-//   private void SetMenuRowHeightChecked(object sender, EventArgs e)  --  CS0103: The name 'mnuXheight_Click' does not exist in the current context
 //   public void ShowPlanner(object sender, EventArgs e)  --  CS0103: The name 'IniPlannerSettings' does not exist in the current context
-//   private static ArrayList CreateSmsFromOldBooking(long newBookingID, Booking droppedBooking  --  CS0103: The name 'GetSmsTypesInNewBookings' does not exist in the current context
-//   private static ArrayList CreateSmsFromOldBooking(int oldBookingId, DataRow bookingRow, OPU  --  CS0103: The name 'GetSmsTypesInNewBookings' does not exist in the current context
 //   public void Planner_Changed(object sender, EventArgs e)  --  CS1061: 'SchedulerUI' does not contain a definition for 'ShowPlanner' and no accessible extension method 'ShowPlanner' accepting a first argument of type 'SchedulerUI' could be found
 using System;
 using System.Data;
@@ -370,44 +367,6 @@ namespace OPUS.UI.Scheduler
         }
 
         /// <summary>
-        /// Finder korrekt rækkehøjde og vælg den
-        /// </summary>
-        private void SetMenuRowHeightChecked(object sender, EventArgs e)
-        {
-            bool foundIt = false;
-            int intRowHeight = 1;
-
-
-            // opdater rowheights-menuen unchecked rowheight items
-            foreach (ToolStripItem ts in frmScheduler.cmnu.Items)
-            {
-                if (ts is ToolStripMenuItem)
-                    if (((ToolStripMenuItem)ts).Tag == (object)"Rowheight" &&
-                        (!(ts is ToolStripSeparator)))
-                        foreach (ToolStripItem sts in ((ToolStripMenuItem)ts).DropDownItems)
-                        {
-                            if (sts is ToolStripMenuItem)
-                            {
-                                if (sender != null)
-                                    intRowHeight = ((PlannerDS.PlannerRow)sender).RowHeight;
-                                // Row-height sub-items carry an eRowHeight Tag. When no planner
-                                // row is given, row height 1 is looked for.
-                                if ((eRowHeight)sts.Tag == (eRowHeight)intRowHeight)
-                                {
-                                    mnuXheight_Click(sts, e);
-                                    foundIt = true;
-                                    break;
-                                }
-                            }
-                        }
-                // Stop after the first matching row-height item, so the click handler runs at most
-                // once.
-                if (foundIt)
-                    return;
-            }
-        }
-
-        /// <summary>
         /// ShowPlanner
         /// </summary>
         public void ShowPlanner(object sender, EventArgs e)
@@ -426,87 +385,6 @@ namespace OPUS.UI.Scheduler
                 IniPlannerSettings(sender, e);
                 PopulateGrid(true, true, false);
             }
-        }
-
-        private static ArrayList CreateSmsFromOldBooking(long newBookingID, Booking droppedBooking, OPUS.UI.Main.SMS objectSMS)
-        {
-            var newSmsList = new ArrayList();
-
-            // A booking with no previous booking has no reminders to carry over, so the list stays
-            // empty.
-            if (droppedBooking.OldBookingID == null)
-                return newSmsList;
-
-            var originalToken = objectSMS.GetSMSByBookingID(droppedBooking.OldBookingID.Value);
-
-            var smsTypesInBatch = new List<int>();
-            var smsTypesInNewBookings = GetSmsTypesInNewBookings();
-
-            foreach (DataRow row in originalToken.Tables["SMS"].Rows)
-            {
-                int smsType = (int)row["Type"];
-
-                // Each SMS type is taken once, and only if it is in the whitelist from
-                // GetSmsTypesInNewBookings. Other old SMS types are not recreated.
-                if (!smsTypesInBatch.Contains(smsType) && smsTypesInNewBookings.Contains(smsType))
-                {
-                    smsTypesInBatch.Add(smsType);
-                }
-            }
-
-            // SetupSMSBooking is called only with at least one type, so a booking whose old
-            // reminders were all of other types gets none.
-            if (smsTypesInBatch.Count > 0)
-            {
-                newSmsList = objectSMS.SetupSMSBooking(newBookingID, droppedBooking.Patient.ActorID,
-                    droppedBooking.RespEmployeeID, droppedBooking.BusinessID, droppedBooking.Date,
-                    droppedBooking.EndDate, 0, smsTypesInBatch);
-            }
-
-            return newSmsList;
-        }
-
-        private static ArrayList CreateSmsFromOldBooking(int oldBookingId, DataRow bookingRow, OPUS.UI.Main.SMS objectSMS)
-        {
-            var newSmsList = new ArrayList();
-
-            // A non-positive old booking ID means there is nothing to copy from.
-            if (oldBookingId <= 0)
-
-                return newSmsList;
-            
-            var originalToken = objectSMS.GetSMSByBookingID(oldBookingId);
-
-            var smsTypesInBatch = new List<int>();
-            var smsTypesInNewBookings = GetSmsTypesInNewBookings();
-
-            foreach (DataRow row in originalToken.Tables["SMS"].Rows)
-            {
-                int smsType = (int)row["Type"];
-
-                if (!smsTypesInBatch.Contains(smsType) && smsTypesInNewBookings.Contains(smsType))
-                {
-                    smsTypesInBatch.Add(smsType);
-                }
-            }
-
-            if (smsTypesInBatch.Count > 0)
-            {
-                // This variant reads the new booking's ID, patient, employee, business and times
-                // from the dataset row, so those columns must be present and non-null.
-                newSmsList = objectSMS.SetupSMSBooking(
-                                                        (int)bookingRow["BookingID"],
-                                                        (int)bookingRow["Actor_ID"], 
-                                                        (int)bookingRow["RespEmployee_ID"], 
-                                                        (int)bookingRow["Business_ID"], 
-                                                        (DateTime)bookingRow["Start"], 
-                                                        (DateTime)bookingRow["End"],
-                                                        0, 
-                                                        smsTypesInBatch
-                                                );
-            }
-
-            return newSmsList;
         }
 
         /// <summary>

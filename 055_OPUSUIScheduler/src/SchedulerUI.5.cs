@@ -588,5 +588,124 @@ namespace OPUS.UI.Scheduler
             }
             OpusGlobal.Instance().SchedulerWebService.UpdateLnkBookingNotification(newLnkBookingNotification);
         }
+
+        /// <summary>
+        /// Finder korrekt rækkehøjde og vælg den
+        /// </summary>
+        private void SetMenuRowHeightChecked(object sender, EventArgs e)
+        {
+            bool foundIt = false;
+            int intRowHeight = 1;
+
+
+            // opdater rowheights-menuen unchecked rowheight items
+            foreach (ToolStripItem ts in frmScheduler.cmnu.Items)
+            {
+                if (ts is ToolStripMenuItem)
+                    if (((ToolStripMenuItem)ts).Tag == (object)"Rowheight" &&
+                        (!(ts is ToolStripSeparator)))
+                        foreach (ToolStripItem sts in ((ToolStripMenuItem)ts).DropDownItems)
+                        {
+                            if (sts is ToolStripMenuItem)
+                            {
+                                if (sender != null)
+                                    intRowHeight = ((PlannerDS.PlannerRow)sender).RowHeight;
+                                // Row-height sub-items carry an eRowHeight Tag. When no planner
+                                // row is given, row height 1 is looked for.
+                                if ((eRowHeight)sts.Tag == (eRowHeight)intRowHeight)
+                                {
+                                    mnuXheight_Click(sts, e);
+                                    foundIt = true;
+                                    break;
+                                }
+                            }
+                        }
+                // Stop after the first matching row-height item, so the click handler runs at most
+                // once.
+                if (foundIt)
+                    return;
+            }
+        }
+
+        private static ArrayList CreateSmsFromOldBooking(long newBookingID, Booking droppedBooking, OPUS.UI.Main.SMS objectSMS)
+        {
+            var newSmsList = new ArrayList();
+
+            // A booking with no previous booking has no reminders to carry over, so the list stays
+            // empty.
+            if (droppedBooking.OldBookingID == null)
+                return newSmsList;
+
+            var originalToken = objectSMS.GetSMSByBookingID(droppedBooking.OldBookingID.Value);
+
+            var smsTypesInBatch = new List<int>();
+            var smsTypesInNewBookings = GetSmsTypesInNewBookings();
+
+            foreach (DataRow row in originalToken.Tables["SMS"].Rows)
+            {
+                int smsType = (int)row["Type"];
+
+                // Each SMS type is taken once, and only if it is in the whitelist from
+                // GetSmsTypesInNewBookings. Other old SMS types are not recreated.
+                if (!smsTypesInBatch.Contains(smsType) && smsTypesInNewBookings.Contains(smsType))
+                {
+                    smsTypesInBatch.Add(smsType);
+                }
+            }
+
+            // SetupSMSBooking is called only with at least one type, so a booking whose old
+            // reminders were all of other types gets none.
+            if (smsTypesInBatch.Count > 0)
+            {
+                newSmsList = objectSMS.SetupSMSBooking(newBookingID, droppedBooking.Patient.ActorID,
+                    droppedBooking.RespEmployeeID, droppedBooking.BusinessID, droppedBooking.Date,
+                    droppedBooking.EndDate, 0, smsTypesInBatch);
+            }
+
+            return newSmsList;
+        }
+
+        private static ArrayList CreateSmsFromOldBooking(int oldBookingId, DataRow bookingRow, OPUS.UI.Main.SMS objectSMS)
+        {
+            var newSmsList = new ArrayList();
+
+            // A non-positive old booking ID means there is nothing to copy from.
+            if (oldBookingId <= 0)
+
+                return newSmsList;
+            
+            var originalToken = objectSMS.GetSMSByBookingID(oldBookingId);
+
+            var smsTypesInBatch = new List<int>();
+            var smsTypesInNewBookings = GetSmsTypesInNewBookings();
+
+            foreach (DataRow row in originalToken.Tables["SMS"].Rows)
+            {
+                int smsType = (int)row["Type"];
+
+                if (!smsTypesInBatch.Contains(smsType) && smsTypesInNewBookings.Contains(smsType))
+                {
+                    smsTypesInBatch.Add(smsType);
+                }
+            }
+
+            if (smsTypesInBatch.Count > 0)
+            {
+                // This variant reads the new booking's ID, patient, employee, business and times
+                // from the dataset row, so those columns must be present and non-null.
+                newSmsList = objectSMS.SetupSMSBooking(
+                                                        (int)bookingRow["BookingID"],
+                                                        (int)bookingRow["Actor_ID"], 
+                                                        (int)bookingRow["RespEmployee_ID"], 
+                                                        (int)bookingRow["Business_ID"], 
+                                                        (DateTime)bookingRow["Start"], 
+                                                        (DateTime)bookingRow["End"],
+                                                        0, 
+                                                        smsTypesInBatch
+                                                );
+            }
+
+            return newSmsList;
+        }
     }
 }

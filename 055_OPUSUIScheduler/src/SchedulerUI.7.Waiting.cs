@@ -10,7 +10,7 @@
 //   private void cmdRepeatWeek(object sender, EventArgs e)  --  CS0117: 'eSchedulerView' does not contain a definition for 'Resource'
 //   private void cmdDeleteWeek(object sender, EventArgs e)  --  CS1739: The best overload for 'DeleteWorkPeriodByOpusWeek' does not have a parameter named 'checkWP'
 //   private void GetWaitingList()  --  CS0117: 'WaitingListDataSelection' does not contain a definition for 'OnlyForProvidingResource'
-//   private void gridWaitingList_InitializeRow(object sender, InitializeRowEventArgs e)  --  CS0246: The type or namespace name 'GridItemBase' could not be found
+//   private void gridWaitingList_InitializeRow(object sender, InitializeRowEventArgs e)  --  CS0246: The type or namespace name 'GridItemBase' could not be found (are you missing a using directive or an assembly reference?)
 //   private void ActorChanged(object sender, OpusCustomerChangedEventArgs e)  --  CS0117: 'OpusCountry' does not contain a definition for 'Qatar'
 //   private void MovePatient(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
 //   private void MoveClinic(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context

@@ -3,14 +3,13 @@
 //   private void gridWaitingList_MouseDown(object sender, MouseEventArgs e) {  --  CS0117: 'eWatchList' does not contain a definition for 'waitinglist'
 //   private void printSelectedDay() {  --  CS0117: 'PrintType' does not contain a definition for 'PrintAll'
 //   private void printSelectedView() {  --  CS0117: 'PrintType' does not contain a definition for 'PrintAll'
-//   private void printFromTo() {  --  CS0246: The type or namespace name 'frmGetFromToPrint' could not be found
+//   private void printFromTo() {  --  CS0246: The type or namespace name 'frmGetFromToPrint' could not be found (are you missing a using directive or an assembly reference?)
 //   public void SetView(Object sender, EventArgs e) {  --  CS0117: 'eWorkingHourStatus' does not contain a definition for 'Schedule'
 //   private void CreateOrDeleteThankYouForVisitingSms(object sender, EventArgs e) {  --  CS0103: The name 'CreateThankYouForVisitingSms' does not exist in the current context
 //   private void CreateThankYouForVisitingSms() {  --  CS0117: 'SMS_State' does not contain a definition for 'Untestet'
 //   private void CreateBookingConfirmationSms() {  --  CS0117: 'SMS_State' does not contain a definition for 'Untestet'
 //   private void EditPreBlock_Click(object sender, System.EventArgs e) {  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPreblock' and no accessible extension method 'OpenPreblock' accepting a first argument of type 'UIScheduler' could be found
 //   private void PrintScheduler(Object sender, System.EventArgs e) {  --  CS0103: The name 'printSelectedDay' does not exist in the current context
-//   private static string GetPatientOrGuardiansMobile(Booking booking) {  --  CS0103: The name 'GetSmsTypesInNewBookings' does not exist in the current context
 using System;
 using System.Data;
 using System.Drawing;
@@ -645,15 +644,5 @@ namespace OPUS.UI.Scheduler
 			}
 		}
 
-		private static string GetPatientOrGuardiansMobile(Booking booking) {
-			SMS sms = new SMS(OpusGlobal.Instance().ActiveBusiness.ActorID);
-            // Only the first prepared message is used to look up the number. With none prepared,
-            // an empty string is returned.
-            System.Collections.ArrayList dataObjects = sms.SetupSMSBooking(booking.BookingID, booking.Patient.ActorID, booking.RespEmployeeID, booking.BusinessID, booking.Date, booking.EndDate, decimal.Zero, GetSmsTypesInNewBookings());
-			if (dataObjects.Count > 0) {
-				return sms.GetPatientOrGuardiansMobileNo((DataSMS)dataObjects[0]);
-			}
-			return "";
-		}
     }
 }

@@ -174,5 +174,16 @@ namespace OPUS.UI.Scheduler {
 				}
 			}
 		}
+
+		private static string GetPatientOrGuardiansMobile(Booking booking) {
+			SMS sms = new SMS(OpusGlobal.Instance().ActiveBusiness.ActorID);
+            // Only the first prepared message is used to look up the number. With none prepared,
+            // an empty string is returned.
+            System.Collections.ArrayList dataObjects = sms.SetupSMSBooking(booking.BookingID, booking.Patient.ActorID, booking.RespEmployeeID, booking.BusinessID, booking.Date, booking.EndDate, decimal.Zero, GetSmsTypesInNewBookings());
+			if (dataObjects.Count > 0) {
+				return sms.GetPatientOrGuardiansMobileNo((DataSMS)dataObjects[0]);
+			}
+			return "";
+		}
 	}
 }

@@ -50,7 +50,6 @@ namespace OPUS.UI.Scheduler
             f.SetSchedulerView += SetView;
             f.SendSMSReminder += mnuSendSMSReminder_Click;
             f.SendSMS += mnuSendSMS_Click;
-            f.SendEmailReminder += mnuSendEmailReminder_Click;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
             OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;

@@ -158,6 +158,7 @@ namespace OPUS.UI.Scheduler
             f.DeleteBooking += DeleteBooking;
             f.DragCompleted += DragCompleted;
             f.DragOutsideCompleted += DragOutsideCompleted;
+            f.SendEmailReminder += mnuSendEmailReminder_Click;
             _objUI.FindBooking += FindBooking;
             frmScheduler.Closed += delegate
             {

@@ -7,7 +7,7 @@
 //   private void cmdQuickCallClick() (frmBooking.4.cs)  --  CS1061: UIScheduler does not contain a definition for OpenListWaitingList
 //   private void cmdPlannedTreatmentClick() (frmBooking.4.cs)  --  CS1061: UIScheduler does not contain a definition for OpenListWaitingList
 //   private void cmdControlListClick() (frmBooking.4.cs)  --  CS1061: UIScheduler does not contain a definition for OpenListWaitingList
-//   public void PreDefBookingText(object sender, EventArgs e) (frmBooking.5.cs)  --  CS0246: The type or namespace name frmPreDefBookingText could not be found
+//   public void PreDefBookingText(object sender, EventArgs e) (frmBooking.5.cs)  --  CS0246: The type or namespace name 'frmPreDefBookingText' could not be found (are you missing a using directive or an assembly reference?)
 using System;
 using System.Collections;
 using System.Collections.Generic;
