@@ -2,14 +2,13 @@
 // Moved unchanged from SchedulerUI.6.cs; each member with its first error:
 //   private void GridSelectionChanged(object sender,OpusAppGridEventArgs e)  --  CS0103: The name 'NewWorkPeriod' does not exist in the current context
 //   private void DoubleClickInGridArea(object sender,OpusAppGridEventArgs e)  --  CS0103: The name 'NewWorkPeriod' does not exist in the current context
-//   public bool BookSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid Boo  --  CS0246: The type or namespace name 'frmBooking' could not be found
+//   public bool BookSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid Boo  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
 //   private bool frmSearch_BookSearchedTime(object sender)  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
-//   private bool SearchFreeBlock(object sender, OpusSearchBookingEventArgs e)  --  CS0266: Cannot implicitly convert type 'int' to 'byte'. An explicit conversion exists
-//   private void PrintAbsentee(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'PrintAbsenteeLetter' and no accessible extension method 'PrintAbsenteeLetter' accepting a first argument of type 'UIScheduler' could be found
-//   private void DeletePreblock_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblock' and no accessible extension method 'DeletePreblock' accepting a first argument of type 'UIScheduler' could be found
-//   private void DeletePreblockSerie_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblockSerie' and no accessible extension method 'DeletePreblockSerie' accepting a first argument of type 'UIScheduler' could be found
+//   private bool SearchFreeBlock(object sender, OpusSearchBookingEventArgs e)  --  CS0266: Cannot implicitly convert type 'int' to 'byte'. An explicit conversion exists (are you missing a cast?)
+//   private void PrintAbsentee(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'PrintAbsenteeLetter' and no accessible extension method 'PrintAbsenteeLetter' accepting a first argument of type 'UIScheduler' could be found (are you missing a using directive or an assembly reference?)
+//   private void DeletePreblock_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblock' and no accessible extension method 'DeletePreblock' accepting a first argument of type 'UIScheduler' could be found (are you missing a using directive or an assembly reference?)
+//   private void DeletePreblockSerie_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblockSerie' and no accessible extension method 'DeletePreblockSerie' accepting a first argument of type 'UIScheduler' could be found (are you missing a using directive or an assembly reference?)
 //   private void EditPreDef_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBookingModel' and no accessible extension method 'OpenBookingModel' accepting a first argument of type 'UIScheduler' could be found
-//   private void DeleteBooking(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeleteBooking' and no accessible extension method 'DeleteBooking' accepting a first argument of type 'UIScheduler' could be found
 //   private void DisplaySearch()  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private bool FreeAppmtBlockSearched(object sender, OpusSearchBookingEventArgs e)  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private void SwitchPlanner_Click(object sender, System.EventArgs e)  --  CS0103: The name 'SetPlanner' does not exist in the current context
@@ -418,16 +417,6 @@ namespace OPUS.UI.Scheduler
 			_objUI.OpenBookingModel(frmScheduler);
 			_objUI.GetBookingModelDynamic();
 			IniInsertMenu();
-		}
-
-		private void DeleteBooking(object sender, System.EventArgs e)
-		{
-			// After deleting, the selection and blocking are cleared so no menu acts on the
-			// removed slot.
-			objUI.DeleteBooking(frmScheduler, (Booking)_selectedTimeSlot, _objUI.dsSchedulerBooking, false);
-			_selectedTimeSlot = null;
-			_appGrid.UnSelectBooking();
-			_appGrid.ResetBlocking();
 		}
 
 		private void DisplaySearch()

@@ -12,7 +12,6 @@ namespace OPUS.UI.Scheduler
         private void WireFormWaiting()
         {
             frmScheduler f = frmScheduler;
-            f.PopupTimeSlotMenu += PopupTimeSlotMenu;
             f.ToolBar_ButtonClick += ToolBar_ButtonClick;
             f.RepeatPreBlock += RepeatPreBlock;
             f.OpenNewBooking += OpenNewBooking;
@@ -21,8 +20,6 @@ namespace OPUS.UI.Scheduler
             f.Planner_Changed += Planner_Changed;
             f.Form_KeyUp += Form_KeyUp;
             f.ActivatePatient += ActivatePatient;
-            f.DragCompleted += DragCompleted;
-            f.DragOutsideCompleted += DragOutsideCompleted;
             f.GridSelectionChanged += GridSelectionChanged;
             f.DoubleClickInGridArea += DoubleClickInGridArea;
             f.CreateOrDeleteThankYouForVisitingSms += CreateOrDeleteThankYouForVisitingSms;
@@ -34,7 +31,6 @@ namespace OPUS.UI.Scheduler
             f.DeletePreBlockSerie += DeletePreblockSerie_Click;
             f.SwitchPlanner += SwitchPlanner_Click;
             f.SearchFreeBlock += SearchFreeBlock;
-            f.DeleteBooking += DeleteBooking;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
             f.MovePatient += MovePatient;
             f.MoveClinic += MoveClinic;
@@ -54,7 +50,6 @@ namespace OPUS.UI.Scheduler
             f.SetSchedulerView += SetView;
             f.SendSMSReminder += mnuSendSMSReminder_Click;
             f.SendSMS += mnuSendSMS_Click;
-            f.SendEmailReminder += mnuSendEmailReminder_Click;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
             OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;

@@ -150,7 +150,9 @@ namespace OPUS.Main
         FallBack1 = 8,
         FallBack2 = 16,
         FallBack3 = 32,
-        FallBack4 = 64
+        FallBack4 = 64,
+        // SchedulerUI's moved-booking notices spell the SMS flag this way.
+        SMS = Sms
     }
 }
 
@@ -192,5 +194,19 @@ namespace OPUS.UI.Scheduler
     public enum BatchObjectType
     {
         BatchPrint = 1
+    }
+}
+
+namespace OPUS.UI.Scheduler
+{
+    // The code of a booking (Booking.BookingCode, 070's Booking.BookingCode int). UIScheduler.DeleteBooking audits the
+    // permanent deletion of a temporary patient's booking whose code lies in the ranges OPEN..COOP or HMO2..CARIOUS;
+    // the booking form writes 0 (no code). The first commit names no values: new, in the order of those ranges.
+    public enum eBookingCode
+    {
+        BOOKING_CODE_OPEN = 1,
+        BOOKING_CODE_COOP = 2,
+        BOOKING_CODE_HMO2 = 3,
+        BOOKING_CODE_CARIOUS = 4
     }
 }

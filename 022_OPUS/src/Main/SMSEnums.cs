@@ -13,7 +13,11 @@ namespace OPUS.Main
         // booking's SMS stands nowhere: new.
         ReminderSMSHandlingUseObservationSettingOnPatient = WantsSMS,
         NoReminderSMSHandling = Mobile,
-        ReminderSMSHandlingOverrideObservationSettingOnPatient = 3
+        ReminderSMSHandlingOverrideObservationSettingOnPatient = 3,
+        // 055's UIScheduler.DeleteBooking (as eHandleSMSReminder) sends the cancellation SMS to every patient with a
+        // mobile number (Mobile), or as the patient and guardians chose (WantsSMS).
+        RECALL_ALL = Mobile,
+        DECIDED_BY_PATIENT = WantsSMS
     }
 
     [Serializable]
@@ -114,7 +118,9 @@ namespace OPUS.Main
         Working = Active,
         ValidSms = Active,
         SMS_Ok = Active,
-        Ready = Active
+        Ready = Active,
+        // 055's SchedulerUI rebuilds a resized booking's reminders while the SMS service is online: the active state.
+        SMSonline = Active
     }
 
     /// <summary>
@@ -268,7 +274,14 @@ namespace OPUS.Main
         ThankYouForVisitingSms = POST_Booking,
         SalesOfferSMS = SalesOffer,
         // 055's frmPrintRecallCard fetches the supplier's recall SMS template under this name: the recall message.
-        PatientRecall = Recall
+        PatientRecall = Recall,
+        // 055's SchedulerUI (the reminders carried over to a moved booking): the three reminders and the message sent
+        // when a booking is made are the types above; a voucher reminder stands nowhere in the first commit: new.
+        FirstReminder = Reminder1,
+        SecondReminder = Reminder2,
+        ThirdReminder = Reminder3,
+        NewAppointment = Booking,
+        VoucherReminder = 20
     }
 
     [Serializable]
