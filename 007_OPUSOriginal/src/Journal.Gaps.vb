@@ -326,12 +326,11 @@ Partial Public Class Journal
         End If
     End Sub
 
-    ' From Journal.11.vb; waits for: Type 'OPUS.Helfo.Sykemelding' is not defined. (062's Sykemelding is left out of 062: it
-    ' needs 067's OPUS.UI.General, which 062 does not reference, frm_Settings, SykemeldingHandler, OPUS.Global.SettingStructureType
-    ' and MsgHeadHandler. Also: 023's OPUS.GalbemexLink.cls_HELFO, whose pieces wait for 037's MsgHeadHandler (itself waiting for
-    ' MessageSerializer); 022's MinorApplicationType.Odontology; PasientmanagementREGCODE (two codes with no value in the first commit); ShowFordelningText and
-    ' IsPrintoutRecord (left-out JOURNAL1 pieces); FinnInitialer (UpgradeSupport.Initials.vb). 007 may reference 062 and 023: neither
-    ' reaches 007.)
+    ' From Journal.11.vb; waits for: 'ShowFordelningText' is not declared. (Both copies, JOURNAL1.2.Gaps.vb and the competing
+    ' JOURNAL1.6.vb, call modIslandsk's SetRefundRateIs, SetRefundRateOrthoIs, OpusIsTRRefundText and OpusIsTRRefundOrthoText in
+    ' their Icelandic branch; they stand nowhere, and no Icelandic orthodontic refund rate stands anywhere. The rest builds:
+    ' 062's Sykemelding, 023's cls_HELFO (both referenced by 007), MinorApplicationType.Odontology, PasientmanagementREGCODE,
+    ' JOURNAL1.IsPrintoutRecord (JOURNAL1.Grid.vb) and FinnInitialer (UpgradeSupport.FinnInitialer.vb).)
     ''' <summary>
     ''' Turns the current objJr record into one journal grid row and updates the tooth chart arrays
     ''' and the form's running totals. The chart is updated even for rows that end up hidden. Only

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 ' Left out: Journal's own members written from their callers (as Journal.Written.vb) that wait, like their callers, for
 ' members still in Journal.Gaps.vb: IterateJournalRows (VelgFraBase's row loop) calls ProcessJournalRow (its first
-' error: Type 'OPUS.Helfo.Sykemelding' is not defined; 062's Sykemelding and 023's cls_HELFO are left out of their parts).
+' error: 'ShowFordelningText' is not declared; see its comment there).
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
 

@@ -85,3 +85,14 @@ Partial Public Class Journal
         rs.Find("ID=" & id)
     End Sub
 End Class
+
+''' <summary>
+''' The registration codes (Journal.Kode) whose unpriced rows ProcessJournalRow treats apart: an incomplete master service
+''' keeps an empty fee cell, a prosthesis plate template shows 0 unless its CodeX is 1. Their numbers are not in the first
+''' commit: new, numbers above the journal's codes (ProcessJournalRow's kode is a Short), so such rows take the Case Else until the
+''' real codes are known.
+''' </summary>
+Public Enum PasientmanagementREGCODE
+    incomplete_master_service = 32700 ' new
+    Protese_Laging_plate_mal = 32701 ' new
+End Enum

@@ -3,4 +3,7 @@
 Friend Enum eLanguage
     isDansk = 2
     isEnglish = 4
+    ' JOURNAL1.IsPrintoutRecord compares OpusLang with these: OpusLanguage's Norway and Sweden under the names it uses.
+    Norwegian = 0
+    Swedish = 1
 End Enum

@@ -310,7 +310,12 @@ namespace OPUS.Main
         PatientRecall = 67108864,
         // 055's rptRecallCard: the same Norwegian type, whose recall cards take the report texts (type 100) of the
         // card's business, as the form takes the active business's.
-        DentalPro = PatientRecall
+        DentalPro = PatientRecall,
+        // 007's Journal grid (ProcessJournalRow) shows each row's clinic in this minor type; stands nowhere: new bit.
+        Odontology = 134217728,
+        // 062's Sykemelding (CreateSykMeldMsgHead) takes the sender's name from the business's last name in this minor
+        // type; stands nowhere: new bit.
+        PN = 268435456
     }
 
     [Serializable]

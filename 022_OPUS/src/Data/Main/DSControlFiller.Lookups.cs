@@ -74,6 +74,24 @@ namespace OPUS.Data.Main
             return 0;
         }
 
+        /// <summary>
+        /// The initials of the employee with the licence id (007's FinnInitialer: the journal grid's signature and student
+        /// columns): the first letters of the first and last name the cached list holds; an empty string when none.
+        /// </summary>
+        public string GetEmployeeInitialsByLicenseID(int employeeLicenseID)
+        {
+            foreach (EmployeeRow row in Employee)
+            {
+                if (row.RowState != DataRowState.Deleted && !row.IsNull("EmployeeLicenseID") && row.EmployeeLicenseID == employeeLicenseID)
+                {
+                    string first = row.IsNull("FirstName") ? string.Empty : row.FirstName.Trim();
+                    string last = row.IsNull("LastName") ? string.Empty : row.LastName.Trim();
+                    return (first.Length > 0 ? first.Substring(0, 1) : string.Empty) + (last.Length > 0 ? last.Substring(0, 1) : string.Empty);
+                }
+            }
+            return string.Empty;
+        }
+
         /// <summary>The ActorID of the business with the licence id; 0 when none.</summary>
         public int GetBusinessActorIDByLicenseID(int businessLicenseID)
         {
