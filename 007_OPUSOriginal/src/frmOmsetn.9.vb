@@ -4,7 +4,6 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Public Class frmOmsetn
     Inherits OPUS.UI.General.frmBase
 
-    Private Property IsAutomaticEcoExport As Boolean
 
     ''' <summary>
     ''' A business cost centre is always required. The organisation's cost centre is also required
@@ -27,29 +26,6 @@ Partial Public Class frmOmsetn
         Return True
     End Function
 
-    Private Sub PrintKassaDagbokReceipt(ecoExportIDs As List(Of Integer))
-
-		' 130930 ny utskrift för kasseapparat utifrån hvilke data som finns i dataset
-		' samt som ski komma att ligge i to_dagbok vid godkjenning i übersikt paa dagbok + kassa
-		' Denna utskrift är knytta till to_dagbok_dagsrapport och skal bara utföras om funktionen er vald, och
-		' helst ikke vid automatisk export   7.0.84
-        If (Not IsAutomaticEcoExport) AndAlso (GlbUseKasseDagbok And _useKassadagbok And Not _dummyEcoExportFileCreated) Then
-            Dim rptTOKassaDagbok As rptTOKassaDagbokReciept = New rptTOKassaDagbokReciept(ecoExportIDs)
-
-            Dim dsData As DataSet = New DataSet()
-
-            dsData = BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(rptTOKassaDagbok.SQLQuery, Nothing, Nothing, Nothing, 30, CommandType.Text)
-            ' An empty result prints nothing, but the report is still disposed.
-            If dsData.Tables(0).Rows.Count > 0 Then
-		        UI.General.PrintUI.PrintReport(rptTOKassaDagbok, UI.General.PrintType.Posts)
-            End If
-
-            rptTOKassaDagbok.Dispose()
-            rptTOKassaDagbok = Nothing
-
-        End If
-
-    End Sub
 
 
     ''' <summary>
@@ -197,24 +173,6 @@ Partial Public Class frmOmsetn
     End Sub
 
 
-    Private Sub StartaSieProgram()
-
-        Dim progName As String = _opusSetting.GetSetting(9000, 14, OPUS.Global.OpusGlobal.Instance().ActiveComputer.ComputerID, Main.SettingType.SieProgram)
-
-		' Errors from reading the setting above are not caught by this handler. Only the Shell
-		' start is.
-		On Error GoTo ErrorHandler
-
-		' An empty program setting means no SIE program is configured, so nothing starts and no
-		' message appears.
-		If progName.Length <= 0 Then Return
-
-		Shell(progName, AppWinStyle.NormalFocus)
-
-		Return
-ErrorHandler: 
-		UI.General.UserMessage.ShowError(Me, UpgradeSupport.LoadResString(2454))
-	End Sub
 	
 	Private Sub SS_DblClick(sender As Object, e As EventArgs) Handles SS.DoubleClick
         On Error Resume Next
@@ -244,87 +202,9 @@ ErrorHandler:
         End If
     End Sub
 	
-    Private Sub VelgPB_Click(eventSender As Object, eventArgs As EventArgs) Handles VelgPB.Click
-
-        HentData(False, False, False, 0, 0, 0, Nothing, Nothing, Nothing, 0, False, False)
-        ' Cleared after every fetch.
-        _isAuthenticated = False
-    End Sub
 
 	
-	Private Sub SettOvfFil()
-        Dim cfgAccLinkForm As frmCfgAccLink = New frmCfgAccLink
-
-		cfgAccLinkForm.ShowDialog()
-
-
-		' The settings dialog can change SieXML, so the transfer caption is refreshed afterwards.
-		If UpgradeSupport.IsEconomyTypePresident OrElse UpgradeSupport.ProgRegn11 OrElse UpgradeSupport.IsBellaren Then
-			Dim accounts As New clsAccounts
-			accounts.GetByAccountingID(pubCID)
-			If accounts.SieXML Then
-				OverførPB.Text = "Skicka till LANVIVIO"
-			Else
-				OverførPB.Text = UpgradeSupport.LoadResString(3371)
-			End If
-		End If
-	End Sub
 	
-	Private Sub SetPermissions()
-		Try
-			PermissionProvider.SetState(VelgPB, True)
-			' The selected scope decides the entity checked for VelgPB. R is granted only when the
-			' active user is connected to that employee, business or enterprise. Otherwise the
-			' button falls back to R_E_Own.
-			If EgetOpt.Checked Then
-				PermissionProvider.SetEntity(VelgPB, Main.Entity.entEmployee)
-                If OPUS.Global.OPUSPermission.IsActiveEmployeeConnectedToActiveUser() Then
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R)
-                Else
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R_E_Own)
-                End If
-            ElseIf FellesOpt.Checked Then
-				PermissionProvider.SetEntity(VelgPB, Main.Entity.entBusiness)
-                If OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser() Then
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R)
-                Else
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R_E_Own)
-                End If
-			ElseIf KlinikkOpt.Checked Then
-				PermissionProvider.SetEntity(VelgPB, Main.Entity.entEnterprise)
-                If OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser() Then
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R)
-                Else
-                    PermissionProvider.SetPermission(VelgPB, Main.Permission.R_E_Own)
-                End If
-			End If
-			
-			PermissionProvider.SetEntity(cmdEvlevan, Main.Entity.entEcoExportTemp)
-			PermissionProvider.SetPermission(cmdEvlevan, Main.Permission.W)
-			PermissionProvider.SetState(cmdEvlevan, True)
-			
-			PermissionProvider.SetEntity(OverførPB, Main.Entity.entEcoExportItem)
-			PermissionProvider.SetPermission(OverførPB, Main.Permission.R)
-			PermissionProvider.SetState(OverførPB, True)
-			
-			PermissionProvider.SetEntity(cmdHistorik, Main.Entity.entEcoExportItem)
-			PermissionProvider.SetPermission(cmdHistorik, Main.Permission.R)
-			PermissionProvider.SetState(cmdHistorik, True)
-			
-			PermissionProvider.SetEntity(btnAgresso, Main.Entity.entEcoExportItem)
-			PermissionProvider.SetPermission(btnAgresso, Main.Permission.R)
-			PermissionProvider.SetState(btnAgresso, True)
-			
-			PermissionProvider.SetEntity(cmdSettings, Main.Entity.entFunctionSettings)
-			PermissionProvider.SetPermission(cmdSettings, Main.Permission.X)
-			PermissionProvider.SetState(cmdSettings, True)
-			
-			' Must run after every SetEntity, SetPermission and SetState call above.
-			PermissionProvider.ApplyPermissions()
-		Catch ex As Exception
-			HandleError(ex)
-		End Try
-	End Sub
 	
 	Private Sub Translate()
 		Try
@@ -365,40 +245,6 @@ ErrorHandler:
 		
 	End Sub
 	
-	''' <summary>
-	''' lngLastID is returned to the caller, taken from the first-file or second-file counter. The
-	''' return value is the row count from HentData.
-	''' </summary>
-	Private Function TransSIE(ByRef overforingsID As Integer, ByRef lngLastID As Integer, ByRef dtmStartDate As Date, ByRef dtmEndDate As Date, Optional bSecondFile As Boolean = False) As Integer
-        Dim intAnt As Integer
-        Dim lTopJID As Integer
-
-        If Not bSecondFile Then
-            lngLastID = HentSisteOvfID()
-        Else
-            lngLastID = HentSisteOvfIDSecondFile()
-        End If
-
-
-        ' Need to find as highest JID number to get all preceding journals
-        Dim accounts As New clsAccounts
-        accounts.GetByAccountingID(pubCID)
-        Dim adoRsMax As ADODB.Recordset = New ADODB.Recordset
-        ' The highest journal ID dated on or after dtmStartDate bounds the fetch. It stays 0 when
-        ' no such journal exists.
-        Dim strSQLMax As String = "SELECT ID FROM Journal WHERE RID = " & pubCID _
-                   & " AND Journal.Dato >= " & sqlDato(dtmStartDate, False, "00:00:00") & " ORDER BY ID"
-        adoRsMax.Open(strSQLMax, UpgradeSupport.AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-        If Not adoRsMax.EOF Then
-            adoRsMax.MoveLast()
-            lTopJID = adoRsMax.Fields("ID").Value
-        End If
-        adoRsMax.Close()
-        adoRsMax = Nothing
-        intAnt = HentData(False, True, True, lngLastID, overforingsID, lTopJID, dtmStartDate, dtmEndDate, Nothing, 0, False, False)
-
-        TransSIE = intAnt
-    End Function
 	
 	''' <summary>
 	''' Returns Ok when unexported items fall outside the current financial year and the export must

@@ -18,34 +18,6 @@ Partial Public Class frmOmsetn
     Inherits OPUS.UI.General.frmBase
 
 
-    ''' <summary>
-    ''' Hides every row whose shown amount columns are all zero. The leading columns and
-    ''' EcoExport_ID are left out because they are never amounts. It reads visibility from split
-    ''' 1, so it must run after IniSpread1.
-    ''' </summary>
-    Private Sub FilterGridForAgressoExport()
-        If OpusGlobal.Instance.IsKI AndAlso IsEconomyTypeSie() AndAlso OpusGlobal.Instance.App.MinorType = Opus.Main.MinorApplicationType.Agresso Then
-            Dim stringFilter = ""
-            Dim agressoGridColumns = New List(Of String)
-            agressoGridColumns.Add(SS.Columns(1).DataField)
-            agressoGridColumns.Add(SS.Columns(2).DataField)
-            agressoGridColumns.Add(SS.Columns(3).DataField)
-            agressoGridColumns.Add(SS.Columns(0).DataField)
-            agressoGridColumns.Add(SS.Columns(37).DataField)
-            For Each column In SS.Splits(1).DisplayColumns
-                If column.Visible AndAlso Not (agressoGridColumns.Contains(column.DataColumn.DataField)) Then
-                    ' The conditions are joined with OR, so a row stays if any visible amount
-                    ' is non-zero. If no column qualifies, the filter stays empty and all rows
-                    ' show.
-                    If Not String.IsNullOrEmpty(stringFilter) Then
-                        stringFilter += " OR "
-                    End If
-                    stringFilter += String.Format("([{0}] <> 0)", column.DataColumn.DataField)
-                End If
-            Next
-            arrGrid.DataTable.DefaultView.RowFilter = stringFilter
-        End If
-    End Sub
 
     ''' <summary>
     ''' The recordset is opened on the first call only. Callers must pass the returned recordset
@@ -330,17 +302,8 @@ Partial Public Class frmOmsetn
         End Try
     End Sub
 
-    Private Sub cmdSettings_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSettings.Click
-        SettOvfFil()
-        ' The setting is read again after the settings file is edited, so changes take effect
-        ' without reopening the form.
-        GetKassadagbokSetting()
-    End Sub
 
 
-    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
-        Utskrift(False)
-    End Sub
 
     Private Sub cmdExcel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExcel.Click
         TDBExportExcel(SS)

@@ -74,27 +74,6 @@ Partial Public Class frmOmsetn
     Private _adoCommandTimeout As Integer = 200
     Private _ecoExportFilePrefix As String = ""
 
-    Public Sub New()
-        MyBase.New()
-
-        'This call is required by the Windows Form Designer.
-        InitializeComponent()
-
-        ' Translate and SetPermissions work on the controls, so they must run after
-        ' InitializeComponent.
-        Translate()
-        SetPermissions()
-
-        economyController = New EconomyController
-        economyController.HasPermissionSearchMasterLicense = OpusGlobal.Instance().App.Permission.HasAccess(OPUS.Main.Entity.BILLING, OPUS.Main.Permission.SEARCH_MASTER_LICENSE)
-
-        Dim specialCountySetting As New OpusSetting(False)
-        specialCounty = CInt(specialCountySetting.GetSetting(8600, 1, OPUS.Main.SettingType.SYSTEM))
-        economyController.SpecialCounty = specialCounty
-
-        ' This runs last because it may hide cmdEvlevan, which must already exist.
-        GetKassadagbokSetting()
-    End Sub
     Private Sub GetKassadagbokSetting()
         ' Outside this case _useKassadagbok stays True and cmdEvlevan keeps its designer visibility.
         If OpusLang = 1 And GlbUseKasseDagbok Then
@@ -104,55 +83,6 @@ Partial Public Class frmOmsetn
             _useKassadagbok = accounts.UseDailyCashRecord
             cmdEvlevan.Visible = _useKassadagbok
         End If
-    End Sub
-    ''' <summary>
-    ''' Formats to two decimals, then rebuilds the string with "." as the separator whatever the
-    ''' locale uses, e.g. 1234.5 becomes "1234.50" even where Format gives "1234,50". Sum is ByRef,
-    ''' so the caller's string is replaced by the formatted value.
-    ''' </summary>
-    Private Function M80ConvNumber(ByRef Sum As String) As Object
-        Dim Tmp As String
-        Dim RestBel As String
-
-        Sum = VB6.Format(Sum, "###0.00")
-
-        ' Format always yields at least "0.00", so there are always three characters to strip
-        ' before the decimals.
-        Tmp = Right(Sum, 2)
-        RestBel = Mid(Sum, 1, Len(Sum) - 3) & "." & Tmp
-
-        M80ConvNumber = RestBel
-    End Function
-    Private Sub SetcboKlinikk()
-        ' Any failure below, including the query, is skipped silently and leaves the list as far
-        ' as it got.
-        On Error Resume Next
-        Dim InxN As Integer
-        Dim RS As ADODB.Recordset
-
-        RS = New ADODB.Recordset
-
-        RS.Open("Select * From Klinik Where Avdeling <> 0 Order By Navn", AdoCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-
-        cboKlinikk.Items.Clear()
-        ' The two fixed entries always take indexes 0 and 1, before any clinic rows.
-        InxN = cboKlinikk.Items.Add(CStr(LoadResString(3301)))
-        VB6.SetItemData(cboKlinikk, InxN, ALLE)
-        InxN = cboKlinikk.Items.Add(CStr(LoadResString(3302)))
-        VB6.SetItemData(cboKlinikk, InxN, 1)
-
-        If Not RS.EOF Then
-            Do While Not RS.EOF
-                cboKlinikk.Items.Add(New VB6.ListBoxItem(RS("Navn").Value, CInt(RS("KlinikkID").Value)))
-                RS.MoveNext()
-            Loop
-
-            ' With no clinic rows nothing is selected, not even the "all" entry.
-            cboKlinikk.SelectedIndex = 0
-        End If
-
-        RS.Close()
-        RS = Nothing
     End Sub
     ''' <summary>
     ''' Only the end date is wired here; picking it turns on the "to" date option.
@@ -177,67 +107,5 @@ Partial Public Class frmOmsetn
     End Sub
 
 
-    Private Sub cmdHistorik_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cmdHistorik.Click
-        Dim FraDato As DateTime
-        Dim TilDato As DateTime
-
-        Try
-            ' The dialog must close before the checks below, because frmOverfor fills
-            ' msOverforingsId through formOmsetn.
-            Dim newEcoExport As New frmOverfor
-            With newEcoExport
-                .formOmsetn = Me
-                .ShowDialog(Me)
-            End With
-
-            ' These setups export from frmOverfor itself, so nothing more is done here.
-            If ProgRegn10() OrElse ProgRegn11() OrElse IsBellaren() Then
-                'Egen metode for eksport av Klinikk fra kontroll til dbist. Se frmOverfor
-            ElseIf ProgRegn9() Then
-                NExportHistory(FraDato, TilDato)
-            Else
-                If ProgRegn5() Then
-                    SwedishHistory(FraDato, TilDato)
-                Else
-                    ' An empty id means no earlier transfer was picked, and the form is left
-                    ' unchanged.
-                    If msOverforingsId = "" Then Exit Sub
-
-                    ' Checking per day here also runs chkVisDag_CheckStateChanged, which clears
-                    ' and locks the name option.
-                    chkVisDag.CheckState = System.Windows.Forms.CheckState.Checked
-                    chkEjRefDato.CheckState = System.Windows.Forms.CheckState.Unchecked
-                    chkTOM.CheckState = System.Windows.Forms.CheckState.Checked
-                    chkVisDag.CheckState = System.Windows.Forms.CheckState.Checked
-                    chkVisNavn.CheckState = System.Windows.Forms.CheckState.Unchecked
-                    chkVisNavn.Enabled = False
-                    FellesOpt.Checked = True
-
-                    ' A reopened transfer shows only column 2 in the first split, captioned with
-                    ' resource 9.
-                    SS.Splits(0).DisplayColumns(0).Visible = False
-                    SS.Splits(0).DisplayColumns(1).Visible = False
-                    SS.Splits(0).DisplayColumns(2).Visible = True
-
-                    SS.Columns(2).Caption = LoadResString(9)
-                    ' The first split is just wide enough for column 2 plus a margin of 35, and
-                    ' the second split takes the rest of the grid width.
-                    SS.Splits(0).SplitSize = SS.Splits(0).DisplayColumns(2).Width + 35
-                    SS.Splits(1).SplitSize = CInt(VB6.PixelsToTwipsX(SS.Width) - SS.Splits(0).SplitSize)
-
-                    SS.Splits(0).DisplayColumns(3).Visible = False
-
-                    ' The transfer's dates are loaded into the pickers last. Setting the end date
-                    ' also fires cboDato_Change, which checks chkTOM again.
-                    cboDato_0.Value = FraDato
-                    cboDato_1.Value = TilDato
-                End If
-            End If
-
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
-
-    End Sub
 
 End Class

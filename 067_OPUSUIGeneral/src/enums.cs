@@ -62,7 +62,9 @@ namespace OPUS.UI.General
 		// frmRptFDoctorCert2's designer; likewise General.
 		LongString = General,
 		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
-		Control = General
+		Control = General,
+		// 007's Utestående designer (s7-c); likewise General.
+		NotEditable = General
 	}
 
 	/// <summary>

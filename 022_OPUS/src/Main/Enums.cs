@@ -549,7 +549,10 @@ namespace OPUS.Main
         NONE = None,
         // 007's frmSnomedToothHealthStatus asks ToolbarButton of the extended-statistics module (an Application_Yes entity):
         // its single right, Yes.
-        ToolbarButton = Yes
+        ToolbarButton = Yes,
+        // 007's frmPaymentView ties its settings button to EndreBrukerinstillinger ("change user settings") of the user
+        // entity (Bruker): the right to modify, under its Norwegian name (as Endre).
+        EndreBrukerinstillinger = Modify
     }
 
     [Serializable]
