@@ -250,23 +250,8 @@ ErrorHandler:
     End Function
 
 
-    Public Function GetPaymentSurveyForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPaymentSurveyForm
-        Try
-            Return New frmPaymentView With {.IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Public Function GetTurnOverSurveyForm2() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTurnOverSurveyForm2
-        Try
-            Return New frmOmsetn2
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
+    ' s7-c: GetPaymentSurveyForm and GetTurnOverSurveyForm2 stand in Service.Screens.vb again (frmPaymentView and frmOmsetn2 build).
+    ' s7-c: frmOmsetn and Utestående build now, but not their constructors (frmOmsetn.Waiting.vb: Entity.BILLING, Permission.SEARCH_MASTER_LICENSE, SettingType.SYSTEM and its SetPermissions' rights stand nowhere; Utest_ende.Waiting.vb: SetPermissions' Entity.Order, Permission.ItemApprove/ItemApprove_Link), and frmOmsetn's data load HentData stands nowhere: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient wait for those.
 
     ''' <summary>
     ''' The Elderix flag is set in the initializer, before the caller shows the form, so it is already

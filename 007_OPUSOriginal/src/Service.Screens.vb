@@ -306,4 +306,23 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+
+    ' s7-c: moved unchanged back out of Service.Forms.vb: the payment survey frmPaymentView and the payment survey 2 frmOmsetn2 build (forms (s7-c)).
+    Public Function GetPaymentSurveyForm(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetPaymentSurveyForm
+        Try
+            Return New frmPaymentView With {.IsStartedFromElderix = isStartedFromElderix}
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    Public Function GetTurnOverSurveyForm2() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTurnOverSurveyForm2
+        Try
+            Return New frmOmsetn2
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

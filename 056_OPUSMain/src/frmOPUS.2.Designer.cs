@@ -690,10 +690,12 @@ namespace OPUS.Main
             this.mnuPaymentSurvey.Size = new System.Drawing.Size(248, 22);
             this.mnuPaymentSurvey.Text = "Payment Survey";
             this.mnuPaymentSurvey.Visible = false;
+            this.mnuPaymentSurvey.Click += new System.EventHandler(this.mnuPaymentSurvey_Click);
             // mnuPaymentSurvey2
             this.mnuPaymentSurvey2.Name = "mnuPaymentSurvey2";
             this.mnuPaymentSurvey2.Size = new System.Drawing.Size(248, 22);
             this.mnuPaymentSurvey2.Text = "Turnover Survey 2";
+            this.mnuPaymentSurvey2.Click += new System.EventHandler(this.mnuTurnoverSurvey2_Click);
             // mnuPayableSurvey
             this.mnuPayableSurvey.Name = "mnuPayableSurvey";
             this.mnuPayableSurvey.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.R | System.Windows.Forms.Keys.Control)));

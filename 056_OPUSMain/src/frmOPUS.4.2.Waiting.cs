@@ -33,12 +33,6 @@ namespace OPUS.Main
             OpenSetupWorkstationDigitalImaging();
         }
 
-        // waits for: The name 'OpenPaymentSurvey' does not exist in the current context
-        private void mnuPaymentSurvey_Click(object sender, EventArgs e)
-        {
-            OpenPaymentSurvey(false);
-        }
-
         // waits for: The name 'OpenPatientNotepad' does not exist in the current context
         private void mnuNotes_Click(object sender, EventArgs e)
         {

@@ -119,6 +119,10 @@ namespace OPUS.Main
         #endregion
         #region mnuPaymentSurvey_Click
 
+        private void mnuPaymentSurvey_Click(object sender, EventArgs e)
+        {
+            OpenPaymentSurvey(false);
+        }
 
         #endregion
         #region Statistics

@@ -255,15 +255,6 @@ namespace OPUS.Main
             e.Graphics.DrawString(actName, ((ComboBox)sender).Font, new SolidBrush(foreground), e.Bounds.X, e.Bounds.Y);
         }
 
-        // waits for: The name 'OpenTurnoverSurvey2' does not exist in the current context
-        /// <summary>
-        /// Kan välja att öppna icke-nyckel form från huvudmenyn
-        /// </summary>
-        private void mnuTurnoverSurvey2_Click(object sender, EventArgs e)
-        {
-            OpenTurnoverSurvey2();
-        }
-
         // waits for: The name 'CloseAndResetOpus' does not exist in the current context
         /// <summary>
         /// Lock patient dental record

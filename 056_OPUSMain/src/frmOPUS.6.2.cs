@@ -290,6 +290,14 @@ namespace OPUS.Main
             frmBehGrupp.ShowDialog();
         }
 
+        /// <summary>
+        /// Kan välja att öppna icke-nyckel form från huvudmenyn
+        /// </summary>
+        private void mnuTurnoverSurvey2_Click(object sender, EventArgs e)
+        {
+            OpenTurnoverSurvey2();
+        }
+
         private void OpenEditTemplates()
         {
             try

@@ -49,10 +49,6 @@ namespace OPUS.Main
             this.mnuRivr.Click += new System.EventHandler(this.mnuRivr_Click);
             // line 706
             this.mnuTurnoverSurvey.Click += new System.EventHandler(this.mnuTurnoverSurvay_Click);
-            // line 712
-            this.mnuPaymentSurvey.Click += new System.EventHandler(this.mnuPaymentSurvey_Click);
-            // line 717
-            this.mnuPaymentSurvey2.Click += new System.EventHandler(this.mnuTurnoverSurvey2_Click);
             // line 723
             this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // line 728

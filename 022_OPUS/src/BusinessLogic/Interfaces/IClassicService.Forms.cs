@@ -10,8 +10,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void DoDividePayment(long recordID, double amount, long code, long triggerRecordID, long invoiceID);
         System.Windows.Forms.Form GetPrintInvoicesList();
         System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
-        System.Windows.Forms.Form GetTurnOverSurveyForm2();
-        System.Windows.Forms.Form GetPaymentSurveyForm(bool isStartedFromElderix);
         void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
         void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
         void OpenInvoice(bool plannedTreatment);

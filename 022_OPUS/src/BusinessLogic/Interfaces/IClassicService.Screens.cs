@@ -50,5 +50,8 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA130008();
         void PrintIA050620_09();
         System.Windows.Forms.Form GetSESubscriptionForm();
+        // s7-c: the payment surveys frmPaymentView and frmOmsetn2 (007's forms (s7-c) block).
+        System.Windows.Forms.Form GetPaymentSurveyForm(bool isStartedFromElderix);
+        System.Windows.Forms.Form GetTurnOverSurveyForm2();
     }
 }

@@ -1,0 +1,47 @@
+// Written from their callers (s7-c): OpenPaymentSurvey, which the Accounting menu's Payment Survey handler (frmOPUS.4.2.cs)
+// calls with false and the Elderix functions of the other versions' timers (frmOPUS.9.cs, frmOPUSMain.Waiting.cs) with
+// true, and OpenTurnoverSurvey2, which mnuTurnoverSurvey2_Click (frmOPUS.6.2.cs; the designer wires it to Turnover
+// Survey 2, mnuPaymentSurvey2) calls: they open 007's payment surveys through Service.GetPaymentSurveyForm (frmPaymentView)
+// and GetTurnOverSurveyForm2 (frmOmsetn2), as OpenPatientStatistics opens its survey (frmOPUS.ClassicScreens.cs).
+using System;
+using System.Windows.Forms;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS
+    {
+        private void OpenPaymentSurvey(bool isStartedFromElderix)
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetPaymentSurveyForm(isStartedFromElderix);
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenTurnoverSurvey2()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetTurnOverSurveyForm2();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+    }
+}
