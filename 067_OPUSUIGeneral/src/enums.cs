@@ -64,7 +64,9 @@ namespace OPUS.UI.General
 		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
 		Control = General,
 		// new (s7-E): 007's frmJrBehTid designer; likewise General.
-		TextBlankNull = General
+		TextBlankNull = General,
+		// 007's Utestående designer (s7-c); likewise General.
+		NotEditable = General
 	}
 
 	/// <summary>

@@ -556,7 +556,10 @@ namespace OPUS.Main
         // its single right, Yes.
         ToolbarButton = Yes,
         // 055's UIScheduler.DeleteBooking asks DELETE (beside WRITE) of bookings: the Delete right.
-        DELETE = Delete
+        DELETE = Delete,
+        // 007's frmPaymentView ties its settings button to EndreBrukerinstillinger ("change user settings") of the user
+        // entity (Bruker): the right to modify, under its Norwegian name (as Endre).
+        EndreBrukerinstillinger = Modify
     }
 
     [Serializable]
