@@ -306,4 +306,104 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+    ' s7-I: OpenInvoice, OpenCard and OpenCash moved unchanged back out of Service.Forms.vb (StartFakturering/StartBetaling build with frmFaktKont).
+    Sub OpenInvoice(ByVal plannedTreatment As Boolean) Implements BusinessLogic.Interfaces.IClassicService.OpenInvoice
+
+        On Error GoTo ErrorHandler
+
+        If Not CheckIfActorIsSelected(Data.Main.ActorType.cust) Then Exit Sub
+
+        ' The order of the branches matters. A planned treatment always uses "Fakt2", even for
+        ' contact type -32000, and the OralHealthMsg prompt is asked only on the ordinary
+        ' invoicing path.
+        If plannedTreatment Then
+            'Plannlagd behandling
+            StartFakturering("Fakt2")
+
+        ElseIf (objPas.ContactType = -32000) Then
+            '90-konto
+            StartFakturering("SamlRak")
+
+        Else
+            'Fakturering
+            If OralHealthMsg() Then
+                StartFakturering("Fakt1")
+            End If
+
+        End If
+        Exit Sub
+
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+
+    End Sub
+
+    ''' <summary>
+    ''' Same flow as OpenCash. The only difference is the True passed to StartBetaling.
+    ''' </summary>
+    Sub OpenCard(ByRef oPT As BusinessLogic.Entities.PayTerminal) Implements BusinessLogic.Interfaces.IClassicService.OpenCard
+        On Error GoTo ErrorHandler
+
+        ' This guard is separate from the one in OpenCash, so the two entry points do not block
+        ' each other.
+        Static running As Boolean
+        If running Then Exit Sub
+
+        objPayTerminal = oPT
+
+        running = True
+        If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
+            ' As in OpenCash, OralHealthMsg runs even for contact type -32000 because And does not
+            ' short-circuit.
+            If Not (objPas.ContactType = -32000) And OralHealthMsg() Then
+                FakturaOption = "Fakt1"
+                StartBetaling(True)
+            End If
+        End If
+        running = False
+        Exit Sub
+
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+    End Sub
+
+    ''' <summary>
+    ''' Starts payment for the selected patient with the given pay terminal. Errors are re-raised,
+    ''' not shown here.
+    ''' </summary>
+    Sub OpenCash(ByRef oPT As BusinessLogic.Entities.PayTerminal) Implements BusinessLogic.Interfaces.IClassicService.OpenCash
+        On Error GoTo ErrorHandler
+
+        ' A Static local in an instance method is kept per Service instance. The flag blocks a
+        ' second entry, for example a repeated click, while a payment start is still running on
+        ' this instance.
+        Static running As Boolean
+
+        If running Then Exit Sub
+
+        ' The terminal is stored in the shared field before the checks, so it is replaced even
+        ' when no payment is started.
+        objPayTerminal = oPT
+        running = True
+
+        If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
+            ' And evaluates both sides, so OralHealthMsg is called, and its age prompt can appear,
+            ' even when the contact type is -32000. Payment starts only when both sides hold.
+            If Not (objPas.ContactType = -32000) And OralHealthMsg() Then
+                FakturaOption = "Fakt1"
+                StartBetaling()
+            End If
+        End If
+
+        running = False
+        Exit Sub
+
+' Every error handler in this class adds a line with "OPUS" to the description and re-raises with
+' the same number and source, so callers can see that the error passed through here.
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+    End Sub
 End Class

@@ -12,9 +12,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
         System.Windows.Forms.Form GetTurnOverSurveyForm2();
         System.Windows.Forms.Form GetPaymentSurveyForm(bool isStartedFromElderix);
-        void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
-        void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
-        void OpenInvoice(bool plannedTreatment);
         System.Windows.Forms.Form GetOutstandingSurvey(bool isStartedFromElderix);
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);

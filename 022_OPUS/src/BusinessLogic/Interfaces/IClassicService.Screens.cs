@@ -50,5 +50,9 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA130008();
         void PrintIA050620_09();
         System.Windows.Forms.Form GetSESubscriptionForm();
+        // s7-I: the invoice and payment openers (007's StartFakturering/StartBetaling build with frmFaktKont)
+        void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
+        void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
+        void OpenInvoice(bool plannedTreatment);
     }
 }
