@@ -1,24 +1,10 @@
-' Left out: members moved unchanged out of BetAvt.vb (with the field RefForm); they wait for the invoicing window frmFaktKont (FakturaReg, bCanceled, txtRecallIntervall) and for OPUS.Defaults.TypeOfDefaults and c1TextBoxControllerInit (its load), which stand nowhere.
+' Left out: members moved unchanged out of BetAvt.vb; OKPB_Click waits for the invoice prints of left-out module code (PrintSDelfaktura, PrintDFaktura, PrintInvoice, PrintFaktura ...), PrintType.opBetalingsplan and MinorApplicationType.OpusKrone, BetAvt_Load for OPUS.Defaults.TypeOfDefaults and c1TextBoxControllerInit (its load), which stand nowhere (s7-I: RefForm and AvbrytPB_Click, which waited only for frmFaktKont, stand in BetAvt.vb again).
 Imports OPUS.UI.General
 Imports OPUS.UI.General.ButtonItems
 Imports OPUS.Global
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class BetAvt
-    Public RefForm As frmFaktKont
-    Private Sub AvbrytPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AvbrytPB.Click
-        Try
-            ' Flags the caller as cancelled and drops the reference, so the caller can tell cancel
-            ' apart from a save.
-            If Not RefForm Is Nothing Then
-                RefForm.bCanceled = True
-                RefForm = Nothing
-            End If
-            Me.Close()
-        Catch ex As Exception
-            VisErr(Me, ex, "BetAvt.AvbrytPB_Click")
-        End Try
-    End Sub
 
     Private Sub OKPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKPB.Click
         Dim Bk As Integer

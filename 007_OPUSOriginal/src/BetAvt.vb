@@ -501,4 +501,18 @@ Partial Friend Class BetAvt
         Next
     End Sub
 
+    Public RefForm As frmFaktKont
+    Private Sub AvbrytPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AvbrytPB.Click
+        Try
+            ' Flags the caller as cancelled and drops the reference, so the caller can tell cancel
+            ' apart from a save.
+            If Not RefForm Is Nothing Then
+                RefForm.bCanceled = True
+                RefForm = Nothing
+            End If
+            Me.Close()
+        Catch ex As Exception
+            VisErr(Me, ex, "BetAvt.AvbrytPB_Click")
+        End Try
+    End Sub
 End Class
