@@ -607,6 +607,7 @@ namespace OPUS.Main
             this.mnuCashCardPayment.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.K | System.Windows.Forms.Keys.Control)));
             this.mnuCashCardPayment.Size = new System.Drawing.Size(248, 22);
             this.mnuCashCardPayment.Text = "Cash/Card Payment";
+            this.mnuCashCardPayment.Click += new System.EventHandler(this.mnuCashCardPayment_Click);
             // mnuInvoicing
             this.mnuInvoicing.Name = "mnuInvoicing";
             this.mnuInvoicing.Size = new System.Drawing.Size(248, 22);
@@ -616,10 +617,12 @@ namespace OPUS.Main
             this.mnuCompletedTreatmentInvoicing.Name = "mnuCompletedTreatmentInvoicing";
             this.mnuCompletedTreatmentInvoicing.Size = new System.Drawing.Size(248, 22);
             this.mnuCompletedTreatmentInvoicing.Text = "Completed Treatment Invoicing";
+            this.mnuCompletedTreatmentInvoicing.Click += new System.EventHandler(this._cmdInvoice_Click);
             // mnuPlannedTreatmentInvoicing
             this.mnuPlannedTreatmentInvoicing.Name = "mnuPlannedTreatmentInvoicing";
             this.mnuPlannedTreatmentInvoicing.Size = new System.Drawing.Size(248, 22);
             this.mnuPlannedTreatmentInvoicing.Text = "Planned Treatment Invoicing";
+            this.mnuPlannedTreatmentInvoicing.Click += new System.EventHandler(this.mnuPlannedTreatmentInvoicing_Click);
             // mnuCountyInvoicing
             this.mnuCountyInvoicing.Name = "mnuCountyInvoicing";
             this.mnuCountyInvoicing.Size = new System.Drawing.Size(248, 22);

@@ -302,31 +302,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenInvoice' does not exist in the current context
-        private void mnuPlannedTreatmentInvoicing_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenInvoice(true);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
 
-        // waits for: The name 'OpenCash' does not exist in the current context
-        private void mnuCashCardPayment_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenCash();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
 
 
 

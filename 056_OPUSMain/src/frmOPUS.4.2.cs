@@ -441,8 +441,30 @@ namespace OPUS.Main
         }
         #endregion
         #region mnuPlannedTreatmentInvoicing_Click
+        private void mnuPlannedTreatmentInvoicing_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenInvoice(true);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
         #endregion
         #region mnuCashCardPayment_Click
+        private void mnuCashCardPayment_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenCash();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
         #endregion
         #region mnuNewCard_Click
         #endregion

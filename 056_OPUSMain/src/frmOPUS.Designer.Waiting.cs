@@ -25,12 +25,6 @@ namespace OPUS.Main
             this.mnuToday.Click += new System.EventHandler(this.mnuToday_Click);
             // line 611
             this.menuAccounting.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 617
-            this.mnuCashCardPayment.Click += new System.EventHandler(this.mnuCashCardPayment_Click);
-            // line 627
-            this.mnuCompletedTreatmentInvoicing.Click += new System.EventHandler(this._cmdInvoice_Click);
-            // line 632
-            this.mnuPlannedTreatmentInvoicing.Click += new System.EventHandler(this.mnuPlannedTreatmentInvoicing_Click);
             // line 657
             this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
             // line 662
