@@ -10,9 +10,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void DoDividePayment(long recordID, double amount, long code, long triggerRecordID, long invoiceID);
         System.Windows.Forms.Form GetPrintInvoicesList();
         System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
-        void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
-        void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
-        void OpenInvoice(bool plannedTreatment);
         System.Windows.Forms.Form GetOutstandingSurvey(bool isStartedFromElderix);
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);

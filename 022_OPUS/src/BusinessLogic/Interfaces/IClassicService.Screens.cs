@@ -53,5 +53,9 @@ namespace OPUS.BusinessLogic.Interfaces
         // s7-c: the payment surveys frmPaymentView and frmOmsetn2 (007's forms (s7-c) block).
         System.Windows.Forms.Form GetPaymentSurveyForm(bool isStartedFromElderix);
         System.Windows.Forms.Form GetTurnOverSurveyForm2();
+        // s7-I: the invoice and payment openers (007's StartFakturering/StartBetaling build with frmFaktKont)
+        void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
+        void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
+        void OpenInvoice(bool plannedTreatment);
     }
 }
