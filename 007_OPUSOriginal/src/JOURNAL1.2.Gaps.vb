@@ -1,6 +1,9 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of JOURNAL1.2.vb; they wait for members of left-out code UserID; what stands nowhere: DoRefreshDentalForms, GetRightText, OpusIsTRRefundOrthoText, OpusIsTRRefundText, SetRefundRateIs, SetRefundRateOrthoIs.
+' Left out: members moved unchanged out of JOURNAL1.2.vb; they wait for members of left-out code UserID; what stands nowhere: DoRefreshDentalForms, GetRightText, SetRefundRateOrthoIs (ShowFordelningText's Icelandic orthodontic rate: no
+' Icelandic orthodontic refund rate stands anywhere, so it is not written; modIslandsk's SetRefundRateIs, OpusIsTRRefundText and
+' OpusIsTRRefundOrthoText stand since s7-L, and a scratch build with a rate in place builds ShowFordelningText, ProcessJournalRow
+' and IterateJournalRows).
 Imports OPUS.General
 Imports System.Reflection
 Imports OPUS.Global

@@ -20,4 +20,27 @@ Partial Module modIslandsk
         IsTreatmentTypeText = [Enum].GetName(GetType(OPUS.BusinessLogic.Enums.Iceland.OpusIsTreatmentType), TreatmentType)
         If IsTreatmentTypeText Is Nothing Then IsTreatmentTypeText = ""
     End Function
+
+    ' Written from its callers (JOURNAL1.ShowFordelningText, IcelandChangeReimbursementForm, frmJrLinje.SettIsPriser): the refund
+    ' percent of an Icelandic patient class; the class rates stand in 022's SjukraTreatmentFactory.GetCompensationPercentage,
+    ' which this hands on to.
+    Public Function SetRefundRateIs(ByVal RefClass As OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs) As Integer
+        Dim treatment As New OPUS.BusinessLogic.Entities.Sjukra.SjukraTreatment
+        treatment.CompensationCategory = RefClass
+        Return OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra.SjukraTreatmentFactory.GetCompensationPercentage(treatment)
+    End Function
+
+    ' Written from its callers (JOURNAL1.ShowFordelningText, rptIsFaktura): the text of a dental row's patient class. No text
+    ' for the classes stands anywhere, so each is shown by its name (as IsTreatmentTypeText above); an unknown value gives "".
+    Public Function OpusIsTRRefundText(ByVal RefClass As OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs) As String
+        OpusIsTRRefundText = [Enum].GetName(GetType(OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs), RefClass)
+        If OpusIsTRRefundText Is Nothing Then OpusIsTRRefundText = ""
+    End Function
+
+    ' Written from its callers (JOURNAL1.ShowFordelningText, rptIsFaktura): the text of an orthodontic row's refund class, 022's
+    ' OrthoRefundIs (rptIsFaktura names it modIslandsk.OpusIsRefundOrtho); shown by its name as OpusIsTRRefundText.
+    Public Function OpusIsTRRefundOrthoText(ByVal RefClass As OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs) As String
+        OpusIsTRRefundOrthoText = [Enum].GetName(GetType(OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs), RefClass)
+        If OpusIsTRRefundOrthoText Is Nothing Then OpusIsTRRefundOrthoText = ""
+    End Function
 End Module

@@ -310,10 +310,10 @@ Public Class rptIsFaktura
 					Typ = IkkeNullTall(rs.Fields("Fordeling").Value)
 					FlNr = IkkeNullTall(rs.Fields("Refusjon").Value)
 					If DTakstTR.Text <> "" Then
-						If Typ = OpusIsTreatmentType.REFUND_DI Then
+						If Typ = OpusIsTreatmentType.Dental Then
 							DTypeTR.Text = modIslandsk.OpusIsTRRefundText(CType(FlNr, OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs))
                         Else
-                            DTypeTR.Text = modIslandsk.OpusIsTRRefundOrthoText(CType(FlNr, modIslandsk.OpusIsRefundOrtho))
+                            DTypeTR.Text = modIslandsk.OpusIsTRRefundOrthoText(CType(FlNr, OrthoRefundIs))
 						End If
 					Else
 						DTypeTR.Text = ""

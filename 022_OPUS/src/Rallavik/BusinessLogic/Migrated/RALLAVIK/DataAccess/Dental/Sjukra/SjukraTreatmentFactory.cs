@@ -141,7 +141,7 @@ namespace OPUS.BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra {
         /// Maps the patient class to our expected reimbursement percentage. Unlisted classes give
         /// 0, the same as EALM.
         /// </summary>
-        private static int GetCompensationPercentage(ref SjukraTreatment treatment) {
+        public static int GetCompensationPercentage(ref SjukraTreatment treatment) {
             if (treatment.CompensationCategory != null) {
                 switch (treatment.CompensationCategory.Value) {
                     case PatientClassIs.EALM: return 0;
