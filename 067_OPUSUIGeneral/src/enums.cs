@@ -220,6 +220,8 @@ namespace OPUS.UI.General
 		DentalExamination = Report,
 		// 055's frmPrintRecallCard prints the recall cards (rptRecallCard) with it: the RecallCard profile.
 		ReminderCard = RecallCard,
+		// 007's modFaktura.PrintFakturaIs prints the Icelandic invoice (rptIsFaktura) with it: the Invoice profile.
+		IsInvoice = Invoice,
 		// 055's frmBooking prints the booking's appointment card (rptMiniAppmtCard, as frmScheduler does) with it.
 		Print = AppmtCard
 	}
