@@ -17,6 +17,9 @@ End Enum
 Friend Enum LanguageCode As Short
     Norsk = 1
     IceLand = 6
+    ' frmRptTHD.9 compares OpusLang with NO and EN (Norway, and every other country, "uk"): new names.
+    NO = Norsk
+    EN = 5
 End Enum
 
 ' PASIENT (gender and personal number by language). This version's OpusLang gives Iceland no index of its own (it is

@@ -1,11 +1,6 @@
 Partial Friend Class frmRptTHD
     Inherits OPUS.UI.General.frmBase
 
-    ''' <summary>
-    ''' Index of the national registry id column in both grids. The second grid's columns are placed
-    ''' at offsets from it (47 to 61), so changing this value moves all of them.
-    ''' </summary>
-    Const maxCol As Integer = 43
 
     ''' <summary>
     ''' The counts are only read and written into footers. The tooth-level totals come from
@@ -146,7 +141,7 @@ Partial Friend Class frmRptTHD
             ' Exactly one of columns 14 and 29 is visible. Norwegian shows 14 and every other
             ' language shows 29.
             Select Case OpusLang
-                Case OpusLanguage.NOR
+                Case Lang.NOR
                     .Splits(0).DisplayColumns(14).Visible = True
                     .Splits(0).DisplayColumns(29).Visible = False
                 Case Else

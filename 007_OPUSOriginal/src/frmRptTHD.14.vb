@@ -11,10 +11,6 @@ Imports OPUS.BusinessLogic.EventArg.OpenView
 Partial Friend Class frmRptTHD
 	Inherits OPUS.UI.General.frmBase
 	
-	''' <summary>
-	''' The grid must have at least maxCol + 1 columns, because column 43 is addressed directly.
-	''' </summary>
-	Private Const maxCol As Integer = 43
 	
 	''' <summary>
 	''' Widths are multiples of MINCOLWIDTH, which this method does not set. With MINCOLWIDTH = 50,
@@ -566,12 +562,6 @@ Partial Friend Class frmRptTHD
         Next
     End Sub
 
-    Private Sub InitializeGridFissureSealing()
-        ' The data is reset before the rows are shown, so the display starts from zero counts.
-        ResetFSData()
-        DisplayFissureSealingRows(False)
-        TranslateGridFissureSealingHeader()
-    End Sub
 
     Private Sub AddFissureSealingGridRow(index As Int16, age As String, sum As String, patientCount As String, examCount As String, toothCount As String, surfaceCount As String)
         ' AppendRows adds one row before the cells at index are written. index must therefore be

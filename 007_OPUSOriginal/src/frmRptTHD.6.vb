@@ -5,7 +5,6 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Friend Class frmRptTHD
     Inherits OPUS.UI.General.frmBase
 
-    Private Const maxCol As Int32 = 43
 
     Private Sub IniC1TDBGrid0()
         ' Any error jumps to the handler. The handler reports the error and clears it, so the
@@ -74,13 +73,6 @@ ErrIniC1TDBGrid0:
 	Err.Clear()
 End Sub
 
-    Private Sub PreIniC1TDBGrid()
-
-        ' Stopped is set to True before HentTHRapport runs, so that call sees it already set.
-        Stopped = True
-        HentTHRapport()
-
-    End Sub
 
     Private Sub IniC1TDBGrid()
 

@@ -4,7 +4,6 @@ Imports C1.Win.C1TrueDBGrid
 Partial Friend Class frmRptTHD
     Inherits OPUS.UI.General.frmBase
 
-    Const maxCol As Integer = 43 'Number of columns ini C1TDBGrid
 
     Private Sub AddDataToLagByClinicGrid()
 

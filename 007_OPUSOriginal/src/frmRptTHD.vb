@@ -112,10 +112,6 @@
     Friend WithEvents btnTransferJalsalio As OPUS.UI.General.OpusButton
     Friend WithEvents tabSymfoni As TabPage
 
-    ''' <summary>
-    ''' Nothing until assigned. Any use before then throws.
-    ''' </summary>
-    Private _opusGlb As OPUS.[Global].OpusGlobal
 
     ''' <summary>
     ''' Dim at class level makes these fields Private. The Short fields hold at most 32767, and a
@@ -124,11 +120,6 @@
     Dim SetterÅr As Short
     Dim blnManuell As Boolean
     Dim blnVelg As Boolean
-    ''' <summary>
-    ''' Declared without bounds, so the array is Nothing until it is assigned or ReDim'd. Indexing
-    ''' it before then throws.
-    ''' </summary>
-    Dim IndKull() As Short
     Dim MinA As Short
     Dim MaxA As Short
     Dim MaxD As Short
@@ -138,17 +129,10 @@
     Dim TaMedTobakk As Boolean
     Dim TaMedDMFS As Boolean
 
-    ''' <summary>
-    ''' Both grid arrays are Nothing until assigned, and they can be set independently of each
-    ''' other.
-    ''' </summary>
-    Dim arrGrid As OPUS.Rome.Service.OPUSXarrayDB
-    Dim arrGrid1 As OPUS.Rome.Service.OPUSXarrayDB
 
     Dim sHeading As String
     Const maxCol As Integer = 43
     Const maxColLibretto As Integer = 62
-    Dim MINCOLWIDTH As Integer
     Dim Stopped As Boolean
 
     Dim HenterData As Boolean
@@ -158,7 +142,6 @@
     ''' An untyped ArrayList. Its items come back as Object and must be cast by the reader.
     ''' </summary>
     Dim aArray As System.Collections.ArrayList
-    Dim UseBRO As Boolean
 
 
     ''' <summary>
@@ -183,20 +166,8 @@
     Private _sumFluorineCoated As Integer
     Private _countReferralFromHeathCenter As Integer
 
-    Private _fissureSealingGrid As OPUS.Rome.Service.OPUSXarrayDB
-    Private _fissureSealingAge As Integer
-    ''' <summary>
-    ''' Nothing until assigned, like IndKull. Check it before indexing.
-    ''' </summary>
-    Private _fsData() As FissureSealingData
 
-    Private _isNorwayPublicSector As Boolean
 
-    Private showLibretto As Boolean
-    Private showChild2011 As Boolean
-    Private _showTabSymfoni As Boolean
 
-    Friend WithEvents _Child2011USXmlGenerator As OPUS.Data.Dental.Child2011.Child2011USXmlGenerator
-    Friend WithEvents _symfoniXmlGenerator As OPUS.Data.Dental.Symfoni.SymfoniXmlGenerator
 
 End Class

@@ -219,7 +219,11 @@ namespace OPUS.UI.General
 		// 055's frmPrintRecallCard prints the recall cards (rptRecallCard) with it: the RecallCard profile.
 		ReminderCard = RecallCard,
 		// 055's frmBooking prints the booking's appointment card (rptMiniAppmtCard, as frmScheduler does) with it.
-		Print = AppmtCard
+		Print = AppmtCard,
+		// 007's frmRptTHD previews its statistics grids with PreviewLocal (the PrintPreview type) and prints the summary grid
+		// with Smart, as a plain report chosen without asking (Standard, as Automatic).
+		PreviewLocal = PrintPreview,
+		Smart = Standard
 	}
 
 	/// <summary>

@@ -189,7 +189,10 @@ namespace OPUS.Main
         // value in the first commit: new bit that no OpusBuild flag uses.
         Azerbadjan = 0x20000,
         // 055's frmBooking.
-        dk = Denmark
+        dk = Denmark,
+        // 007's frmRptTHD shows homes and patient groups in New Zealand (with Opus_N); no value in the first commit: new,
+        // the top bit, which no other country or OpusBuild flag uses.
+        NewZealand = int.MinValue
     }
 
     [Serializable]
@@ -248,7 +251,9 @@ namespace OPUS.Main
         OPplicare = 12,
         TannhelseSky = OPplicare,
         // 055's waiting-list statistics shows its age-group choices in Elderix; no value in the first commit: new.
-        Elderix = 13
+        Elderix = 13,
+        // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no value in the first commit: new.
+        Opus_N = 14
     }
 
     [Serializable]
@@ -549,7 +554,10 @@ namespace OPUS.Main
         NONE = None,
         // 007's frmSnomedToothHealthStatus asks ToolbarButton of the extended-statistics module (an Application_Yes entity):
         // its single right, Yes.
-        ToolbarButton = Yes
+        ToolbarButton = Yes,
+        // 007's frmRptTHD asks Page1 of Statistics and PasswordConfiguration (its child-2011 and lag-by-clinic tabs): a page's
+        // single right, Yes (every bit of the short is taken).
+        Page1 = Yes
     }
 
     [Serializable]
