@@ -436,12 +436,6 @@ Partial Friend Class frmTannlanradex
 
     End Sub
 
-    Private Sub ActorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' Reloads only when a patient is selected.
-        If GLBPID > 0 Then
-            Call SettData()
-        End If
-    End Sub
 
     Private Sub FerdigChk_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles FerdigChk.MouseDown
         ' MouseDown runs before the click is handled, so Checked is the state before this click.

@@ -44,6 +44,8 @@ namespace OPUS.Main
         CompanyOwner = 32,
         // Added for 056's frmOPUS.Translate (economy button): NoEconomy is None; Classic (the classic economy module) new.
         NoEconomy = None,
-        Classic = 33
+        Classic = 33,
+        // 007's frmTannlanradex reads its risk codes from CodeX in this economy (with MajorApplicationType.BookingSoftware); new.
+        CapitationWithManualFee = 34
     }
 }

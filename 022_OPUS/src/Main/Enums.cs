@@ -253,7 +253,9 @@ namespace OPUS.Main
         // 055's waiting-list statistics shows its age-group choices in Elderix; no value in the first commit: new.
         Elderix = 13,
         // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no value in the first commit: new.
-        Opus_N = 14
+        Opus_N = 14,
+        // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no value in the first commit: new.
+        BookingSoftware = 15
     }
 
     [Serializable]
