@@ -192,7 +192,9 @@ namespace OPUS.Main
         dk = Denmark,
         // 007's frmRptTHD shows homes and patient groups in New Zealand (with Opus_N); no value in the first commit: new,
         // the top bit, which no other country or OpusBuild flag uses.
-        NewZealand = int.MinValue
+        NewZealand = int.MinValue,
+        // 007's frmHenvList: the Spanish installations (Spanish above).
+        Spain = Spanish
     }
 
     [Serializable]

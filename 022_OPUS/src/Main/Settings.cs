@@ -83,7 +83,10 @@ namespace OPUS.Main
         frmPaymentViewSettings,
         frmDentalRecordSettings,
         // 055's frmAppointments keeps its shown columns under this name: FormAppointmentsShownColumns.
-        apps__Columns = FormAppointmentsShownColumns
+        apps__Columns = FormAppointmentsShownColumns,
+        // 007's frmHenvList keeps the six shown columns of its referral (remiss) list under this name: RemittanceShownColumns
+        // (070 seeds it "111111", the columns to show in the remittance list).
+        StatusViewSettings = RemittanceShownColumns
     }
 
     [Serializable]

@@ -1,0 +1,5 @@
+' ActorCustomerTypes stood nowhere: written from its caller, frmHenvList.HentData, which compares a sent referral's
+' Customer.ActorType with it; the customer types under the numbers of OPUS.Data.Main.ActorType.
+Friend Enum ActorCustomerTypes
+    Clinic = OPUS.Data.Main.ActorType.Clinic
+End Enum
