@@ -55,64 +55,6 @@ ErrorHandler:
     End Function
 
     ''' <summary>
-    ''' Needs a selected patient whose birth date is after Date.MinValue. Without a birth date the
-    ''' user is warned and Nothing is returned.
-    ''' </summary>
-    Function GetTHDataForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetTHDataForm
-
-
-        Try
-            Dim formTHD As Form = Nothing
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-                If objPas.PasFDato > Date.MinValue Then
-                    formTHD = New frmTannlanradex
-                Else
-                    UI.General.UserMessage.ShowWarning(LoadResString(405))
-                    formTHD = Nothing
-                End If
-            Else
-                formTHD = Nothing
-            End If
-            Return formTHD
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetRptTHDForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetRptTHDForm
-        Try
-            Return New frmRptTHD
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetListEpikrisForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetListEpikrisForm
-        Try
-            Return New frmHenvList
-
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetNotepadForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetNotepadForm
-        Try
-            If CheckIfActorIsSelected(Data.Main.ActorType.cust) Then
-                Return New Notatblokk
-            Else
-                Return Nothing
-            End If
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    ''' <summary>
     ''' Tag marks the frmAbonn mode: "1" here and "0" in GetSESubscriptionForm. IniForm and
     ''' HentDataBarn run only when the tag held "0".
     ''' </summary>

@@ -990,4 +990,11 @@ Err_Handler:
         CheckPassword = CheckPassword(pwType, BID)
     End Function
 
+    Public Function FinnInitialer(ByVal bid As Integer) As String
+        Return OPUS.Global.OpusGlobal.Instance.DSControlFiller.GetEmployeeInitialsByLicenseID(bid)
+    End Function
+
+    Function GetBusinessInitialsByLicenseID(ByVal rid As Integer) As String
+        Return OPUS.Global.OpusGlobal.Instance.DSControlFiller.GetBusinessInitialsByLicenseID(rid)
+    End Function
 End Module

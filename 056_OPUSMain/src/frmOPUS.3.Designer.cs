@@ -581,6 +581,7 @@ namespace OPUS.Main
             mnuOralHealth.Size = new System.Drawing.Size(238, 22);
             mnuOralHealth.Text = "Oral Health";
             mnuOralHealth.Visible = false;
+            mnuOralHealth.Click += new System.EventHandler(this.mnuOralHealth_Click);
             // 
             // mnuSNOMED
             // 

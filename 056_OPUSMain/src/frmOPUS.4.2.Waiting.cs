@@ -360,12 +360,6 @@ namespace OPUS.Main
             OpenToolsExportPatOpus();
         }
 
-        // waits for: The name 'OpenReportsOralHealth' does not exist in the current context
-        private void mnuOralHealth_Click(object sender, EventArgs e)
-        {
-            OpenReportsOralHealth();
-        }
-
         // waits for: The name 'OpenSetupAllAuditing' does not exist in the current context
         private void mnuActivityAuditing_Click(object sender, EventArgs e)
         {

@@ -80,7 +80,10 @@ namespace OPUS.Main
 
         #endregion
         #region mnuOralHealth_Click
-
+        private void mnuOralHealth_Click(object sender, EventArgs e)
+        {
+            OpenReportsOralHealth();
+        }
 
         #endregion
         #region mnuImpressionTrays_Click

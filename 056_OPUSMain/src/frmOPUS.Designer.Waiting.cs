@@ -220,8 +220,6 @@ namespace OPUS.Main
             this.mnuArchiveList.Click += new System.EventHandler(this.mnuArchiveList_Click);
             // line 617
             mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
-            // line 639
-            mnuOralHealth.Click += new System.EventHandler(this.mnuOralHealth_Click);
             // line 647
             mnuSNOMED.Click += new System.EventHandler(this.mnuSNOMED_Click);
             // line 661

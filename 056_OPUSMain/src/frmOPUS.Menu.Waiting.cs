@@ -261,27 +261,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetRptTHDForm' and no accessible extension method 'GetRptTHDForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuReportsOralHealth</c> control.
-        /// </summary>
-        private void OpenReportsOralHealth()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetRptTHDForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, true, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'Service' does not contain a definition for 'OpenQueryAdminDB' and no accessible extension method 'OpenQueryAdminDB' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuReportsAuditing</c> control.

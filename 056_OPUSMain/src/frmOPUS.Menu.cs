@@ -342,6 +342,26 @@ namespace OPUS.Main
         }
 
         /// <summary>
+        /// Handles the Click-event for the <c>mnuReportsOralHealth</c> control.
+        /// </summary>
+        private void OpenReportsOralHealth()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetRptTHDForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, true, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
         /// Handles the Click-event for the <c>mnuReportsInvoicesReceiptsSurvey</c> control.
         /// </summary>
         private void OpenReportsInvoicesReceiptsSurvey()

@@ -422,6 +422,12 @@ namespace OPUS.BusinessLogic.Controllers
             return groupSetting;
         }
 
+        /// <summary>The setting of an area (its group), as 007's Notatblokk asks for it (SettingArea.cs).</summary>
+        public object GetSetting(OPUS.Master.Settings setting, OPUS.Setup.SettingArea area)
+        {
+            return GetSetting((int)area, (byte)setting);
+        }
+
         /// <summary>
         /// The requested type picks a level inside a composite definition. Economic levels need a
         /// GroupEconomic definition and location levels need a GroupLocation definition. User and

@@ -25,10 +25,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         bool OKToOpenBalance(short loadType);
         System.Windows.Forms.Form GetChildDentalCareForm();
-        System.Windows.Forms.Form GetNotepadForm();
-        System.Windows.Forms.Form GetListEpikrisForm();
-        System.Windows.Forms.Form GetRptTHDForm();
-        System.Windows.Forms.Form GetTHDataForm();
         void PrintIA050612();
         void PrintIA050620();
         void PrintIA050614();

@@ -50,5 +50,9 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA130008();
         void PrintIA050620_09();
         System.Windows.Forms.Form GetSESubscriptionForm();
+        System.Windows.Forms.Form GetTHDataForm();
+        System.Windows.Forms.Form GetRptTHDForm();
+        System.Windows.Forms.Form GetListEpikrisForm();
+        System.Windows.Forms.Form GetNotepadForm();
     }
 }

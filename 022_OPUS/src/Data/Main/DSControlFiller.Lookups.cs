@@ -130,6 +130,32 @@ namespace OPUS.Data.Main
             return row == null || row.IsNull("EmployeeLicenseID") ? 0 : row.EmployeeLicenseID;
         }
 
+        /// <summary>
+        /// The initials of the employee with the licence id (007's UpgradeSupport.FinnInitialer: Notatblokk's stamp, Journal,
+        /// the reports); an empty string when unknown. SelectMainDataControlFiller selects Initials with the employees and
+        /// businesses, and the fill adds the column the typed tables do not declare.
+        /// </summary>
+        public string GetEmployeeInitialsByLicenseID(int employeeLicenseID)
+        {
+            foreach (EmployeeRow row in Employee)
+            {
+                if (row.RowState != DataRowState.Deleted && !row.IsNull("EmployeeLicenseID") && row.EmployeeLicenseID == employeeLicenseID)
+                    return Employee.Columns.Contains("Initials") && !row.IsNull("Initials") ? row["Initials"].ToString() : string.Empty;
+            }
+            return string.Empty;
+        }
+
+        /// <summary>The initials of the business with the licence id (007's UpgradeSupport.GetBusinessInitialsByLicenseID); as above.</summary>
+        public string GetBusinessInitialsByLicenseID(int businessLicenseID)
+        {
+            foreach (BusinessRow row in Business)
+            {
+                if (row.RowState != DataRowState.Deleted && !row.IsNull("BusinessLicenseID") && row.BusinessLicenseID == businessLicenseID)
+                    return Business.Columns.Contains("Initials") && !row.IsNull("Initials") ? row["Initials"].ToString() : string.Empty;
+            }
+            return string.Empty;
+        }
+
         public partial class EmployeeDataTable
         {
             public EmployeeRow FindByActorID(int actorID)
