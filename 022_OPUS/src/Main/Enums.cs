@@ -189,7 +189,12 @@ namespace OPUS.Main
         // value in the first commit: new bit that no OpusBuild flag uses.
         Azerbadjan = 0x20000,
         // 055's frmBooking.
-        dk = Denmark
+        dk = Denmark,
+        // 007's frmRptTHD shows homes and patient groups in New Zealand (with Opus_N); no value in the first commit: new,
+        // the top bit, which no other country or OpusBuild flag uses.
+        NewZealand = int.MinValue,
+        // 007's frmHenvList: the Spanish installations (Spanish above).
+        Spain = Spanish
     }
 
     [Serializable]
@@ -248,7 +253,11 @@ namespace OPUS.Main
         OPplicare = 12,
         TannhelseSky = OPplicare,
         // 055's waiting-list statistics shows its age-group choices in Elderix; no value in the first commit: new.
-        Elderix = 13
+        Elderix = 13,
+        // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no value in the first commit: new.
+        Opus_N = 14,
+        // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no value in the first commit: new.
+        BookingSoftware = 15
     }
 
     [Serializable]
@@ -555,11 +564,14 @@ namespace OPUS.Main
         // 007's frmSnomedToothHealthStatus asks ToolbarButton of the extended-statistics module (an Application_Yes entity):
         // its single right, Yes.
         ToolbarButton = Yes,
+        // 007's frmRptTHD asks Page1 of Statistics and PasswordConfiguration (its child-2011 and lag-by-clinic tabs): a page's
+        // single right, Yes,
         // 055's UIScheduler.DeleteBooking asks DELETE (beside WRITE) of bookings: the Delete right.
         DELETE = Delete,
         // 007's frmPaymentView ties its settings button to EndreBrukerinstillinger ("change user settings") of the user
         // entity (Bruker): the right to modify, under its Norwegian name (as Endre).
-        EndreBrukerinstillinger = Modify
+        EndreBrukerinstillinger = Modify (every bit of the short is taken).
+        Page1 = Yes
     }
 
     [Serializable]

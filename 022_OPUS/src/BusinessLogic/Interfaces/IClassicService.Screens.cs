@@ -57,5 +57,9 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenCash(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
         void OpenCard(ref OPUS.BusinessLogic.Entities.PayTerminal oPT);
         void OpenInvoice(bool plannedTreatment);
+        System.Windows.Forms.Form GetTHDataForm();
+        System.Windows.Forms.Form GetRptTHDForm();
+        System.Windows.Forms.Form GetListEpikrisForm();
+        System.Windows.Forms.Form GetNotepadForm();
     }
 }

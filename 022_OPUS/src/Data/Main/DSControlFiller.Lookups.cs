@@ -74,24 +74,6 @@ namespace OPUS.Data.Main
             return 0;
         }
 
-        /// <summary>
-        /// The initials of the employee with the licence id (007's FinnInitialer: the journal grid's signature and student
-        /// columns): the first letters of the first and last name the cached list holds; an empty string when none.
-        /// </summary>
-        public string GetEmployeeInitialsByLicenseID(int employeeLicenseID)
-        {
-            foreach (EmployeeRow row in Employee)
-            {
-                if (row.RowState != DataRowState.Deleted && !row.IsNull("EmployeeLicenseID") && row.EmployeeLicenseID == employeeLicenseID)
-                {
-                    string first = row.IsNull("FirstName") ? string.Empty : row.FirstName.Trim();
-                    string last = row.IsNull("LastName") ? string.Empty : row.LastName.Trim();
-                    return (first.Length > 0 ? first.Substring(0, 1) : string.Empty) + (last.Length > 0 ? last.Substring(0, 1) : string.Empty);
-                }
-            }
-            return string.Empty;
-        }
-
         /// <summary>The ActorID of the business with the licence id; 0 when none.</summary>
         public int GetBusinessActorIDByLicenseID(int businessLicenseID)
         {
@@ -156,6 +138,32 @@ namespace OPUS.Data.Main
         {
             EmployeeRow row = Employee.FindByActorID(actorID);
             return row == null || row.IsNull("EmployeeNo") ? string.Empty : row.EmployeeNo;
+        }
+
+        /// <summary>
+        /// The initials of the employee with the licence id (007's UpgradeSupport.FinnInitialer: Notatblokk's stamp, Journal,
+        /// the reports); an empty string when unknown. SelectMainDataControlFiller selects Initials with the employees and
+        /// businesses, and the fill adds the column the typed tables do not declare.
+        /// </summary>
+        public string GetEmployeeInitialsByLicenseID(int employeeLicenseID)
+        {
+            foreach (EmployeeRow row in Employee)
+            {
+                if (row.RowState != DataRowState.Deleted && !row.IsNull("EmployeeLicenseID") && row.EmployeeLicenseID == employeeLicenseID)
+                    return Employee.Columns.Contains("Initials") && !row.IsNull("Initials") ? row["Initials"].ToString() : string.Empty;
+            }
+            return string.Empty;
+        }
+
+        /// <summary>The initials of the business with the licence id (007's UpgradeSupport.GetBusinessInitialsByLicenseID); as above.</summary>
+        public string GetBusinessInitialsByLicenseID(int businessLicenseID)
+        {
+            foreach (BusinessRow row in Business)
+            {
+                if (row.RowState != DataRowState.Deleted && !row.IsNull("BusinessLicenseID") && row.BusinessLicenseID == businessLicenseID)
+                    return Business.Columns.Contains("Initials") && !row.IsNull("Initials") ? row["Initials"].ToString() : string.Empty;
+            }
+            return string.Empty;
         }
 
         public partial class EmployeeDataTable
