@@ -295,4 +295,117 @@ Partial Public Class Journal
     End Sub
 
 #End Region
+#Region "Print, claim and row menus whose routines wait (s7-M)"
+    ' The sick-leave form of the row (22910; RefTBID, CodeX 2019 for the 2019 form) opened again, as the print menu's
+    ' mnuNav0807 opens a new one: waits for Norsk.StartNAV0807 (frm_NAV0807, frm_NAV0807_2019).
+    Friend Sub mnuGetNAV0807_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetNAV0807.Click
+        Norsk.StartNAV0807(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value), DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value))
+    End Sub
+    Friend Sub mnuGetNAV0807_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetNAV0807.Popup
+        mnuGetNAV0807_Click(eventSender, eventArgs)
+    End Sub
+
+    ' A new Swedish pre-request (planned print menu): waits for Svensk.StartPreRequest (frmSERequest).
+    Friend Sub mnuPreRequest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPreRequest.Click
+        Svensk.StartPreRequest()
+    End Sub
+    Friend Sub mnuPreRequest_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPreRequest.Popup
+        mnuPreRequest_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The row's pre-request (RefTBID) opened again as frmHenvList's pre-request list opens it: a 200807 claim in the TVR2008
+    ' window, others in frmSERequest, as a recall when registered on an earlier day or by another clinic; waits for
+    ' Svensk.StartPreRequest.
+    Friend Sub mnuGetPreRequest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetPreRequest.Click
+        Dim id As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        Dim bRecallFHP As Boolean = (CDate(objJr.rs.Fields("Dato").Value).Date <> Date.Today) Or (DataKonv.IkkeNullTall(objJr.rs.Fields("RID").Value) <> pubCID)
+        If DataKonv.IkkeNullTall(objJr.rs.Fields("InsuranceSystem").Value) = 200807 Then
+            OpusGlobal.Instance.OpenTVR2008(Nothing, New OpusTVR2008EventArgs(id, New PatientHandler(GLBPID), 3))
+        Else
+            Svensk.StartPreRequest(bRecallFHP, id, "")
+        End If
+    End Sub
+    Friend Sub mnuGetPreRequest_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetPreRequest.Popup
+        mnuGetPreRequest_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The row's pre-request printed again, as frmHenvList reprints it: waits for Svensk.PrintSEPreRequest (Svensk.6.Forms.vb).
+    Friend Sub mnuPrintPreRequest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintPreRequest.Click
+        Svensk.PrintSEPreRequest(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value))
+    End Sub
+    Friend Sub mnuPrintPreRequest_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintPreRequest.Popup
+        mnuPrintPreRequest_Click(eventSender, eventArgs)
+    End Sub
+
+    ' Every invoice of the row's visit (its FaktID), by country: waits for Norsk.NoPrintAll (Norsk.26.Forms.vb) and
+    ' modFinsk.FiPrintAll (modFinsk.Forms.vb); Svensk.SEPrintAll builds.
+    Friend Sub mnuPrintAll_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Click
+        Dim faktID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)
+        Select Case OpusLang
+            Case 0
+                Norsk.NoPrintAll(faktID)
+            Case 1
+                Svensk.SEPrintAll(faktID)
+            Case 3
+                modFinsk.FiPrintAll(faktID)
+        End Select
+    End Sub
+    Friend Sub mnuPrintAll_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Popup
+        mnuPrintAll_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The Danish diagnostic and preventive basic service (DKDFG: frmDKDiagnostic, its DKDiagnosticID in the row's RefTBID):
+    ' a new one for the row as frmJrLinje creates it, the row's one opened again, or printed (the form's print-only
+    ' button); waits for frmDKDiagnostic.
+    Friend Sub mnuCreateDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCreateDKDFG.Click
+        frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
+        frmDKDiagnostic.DefInstance.ShowDialog()
+        frmDKDiagnostic.DefInstance = Nothing
+    End Sub
+    Friend Sub mnuCreateDKDFG_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCreateDKDFG.Popup
+        mnuCreateDKDFG_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuGetDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetDKDFG.Click
+        frmDKDiagnostic.DefInstance.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
+        frmDKDiagnostic.DefInstance.ShowDialog()
+        frmDKDiagnostic.DefInstance = Nothing
+    End Sub
+    Friend Sub mnuGetDKDFG_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetDKDFG.Popup
+        mnuGetDKDFG_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Click
+        frmDKDiagnostic.DefInstance.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
+        frmDKDiagnostic.DefInstance.Show()
+        frmDKDiagnostic.DefInstance.PrintDiagnostic()
+        frmDKDiagnostic.DefInstance.Close()
+        frmDKDiagnostic.DefInstance = Nothing
+    End Sub
+    Friend Sub mnuPrintDKDFG_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Popup
+        mnuPrintDKDFG_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The orthodontic treatment evaluation of the row (code 29380, its kjoEval ID in RefTBID): waits for frmKjOrtEval.
+    Friend Sub mnuHentKjOrtBehEval_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehEval.Click
+        frmKjOrtEval.DefInstance.ID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        frmKjOrtEval.DefInstance.ShowDialog()
+    End Sub
+    Friend Sub mnuHentKjOrtBehEval_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehEval.Popup
+        mnuHentKjOrtBehEval_Click(eventSender, eventArgs)
+    End Sub
+
+    ' A new orthodontic treatment agreement (planned print menu, for orthodontists; ID 0 registers a new one, which writes
+    ' its journal row and prints): waits for frm_KjOrtBehAvtale.
+    Friend Sub mnuKjOrtBehAvtale_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuKjOrtBehAvtale.Click
+        frm_KjOrtBehAvtale.DefInstance.ID = 0
+        frm_KjOrtBehAvtale.DefInstance.ShowDialog()
+    End Sub
+    Friend Sub mnuKjOrtBehAvtale_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuKjOrtBehAvtale.Popup
+        mnuKjOrtBehAvtale_Click(eventSender, eventArgs)
+    End Sub
+
+#End Region
 End Class

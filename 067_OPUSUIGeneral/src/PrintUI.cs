@@ -45,6 +45,15 @@ namespace OPUS.UI.General
             return PrintReport(OpusGlobal.Instance().ActiveComputer.ComputerID, r, "", printType);
         }
 
+        /// <summary>
+        /// The one-argument form 007's prints call (mod_Print.PrintNAV0807, modFaktura's reminder list,
+        /// frm_StatusSok): the standard print type.
+        /// </summary>
+        public static bool PrintReport(DataDynamics.ActiveReports.ActiveReport r)
+        {
+            return PrintReport(r, PrintType.Standard);
+        }
+
         public static bool PrintReport(int computerID, DataDynamics.ActiveReports.ActiveReport r, PrintType printType)
         {
             return PrintReport(computerID, r, "", printType);

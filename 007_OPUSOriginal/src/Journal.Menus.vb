@@ -1,0 +1,71 @@
+Option Strict Off
+Option Explicit On
+' Journal's print, claim and row menu handlers of the shared EVENTS list (issue 14, s7-M) whose routines build, written
+' from their names and the routines that do their job. As in Journal.Events.vb, a Popup forwards to its Click. The items
+' of the row menu mJrGrid act on the current row (objJr.rs, which ShowRightClickMenu seeks to), as the standing
+' mnuRefSkjema/mnuGetDoctorCert do; the handlers whose routines wait stand in Journal.Events.Waiting.vb.
+Imports OPUS.Global
+Partial Public Class Journal
+    Inherits OPUS.UI.General.frmBase
+
+#Region "NAV 08-07 and the Swedish pre-requests"
+    ' The sick-leave form of the row (code 22910, its NoNAV0807(2019) ID in RefTBID, 2019 in CodeX for the 2019 form)
+    ' printed with the NAV pages, as the 2019 form's OK button prints it (mod_Print.PrintNAV0807).
+    Friend Sub mnuPrintNAV0807_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintNAV0807.Click
+        PrintNAV0807(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value), DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value), True)
+    End Sub
+    Friend Sub mnuPrintNAV0807_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintNAV0807.Popup
+        mnuPrintNAV0807_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The CTakt case of the row's pre-request (its SEPreRequestID in RefTBID is the case's FHP_ID), as frmHenvList's
+    ' pre-request list opens it in CTakt.
+    Friend Sub mnuGetPreRequestCTakt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetPreRequestCTakt.Click
+        modCTakt.OpenCTaktWithFHPCase(CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)))
+    End Sub
+    Friend Sub mnuGetPreRequestCTakt_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetPreRequestCTakt.Popup
+        mnuGetPreRequestCTakt_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The TVR2008 claim window (018's UISeTVR2008 through OpusGlobal.OpenTVR2008) for the chosen rows of the grid (their
+    ' Tags, as GetSelectedRowsApplication reads them) in the mode the item names: validate the planned rows, send them
+    ' as a pre-assessment (also with STB), validate the performed rows only; then the dental forms are refreshed.
+    Private Sub OpenTVR2008ForChosenRows(ByVal claimMode As OPUS.Main.FKClaimMode)
+        Dim rows As New List(Of OpusTVR2008ClassType)
+        For Each r As DataGridViewRow In DV.Rows
+            If CBool(r.Tag) Then rows.Add(New OpusTVR2008ClassType(CInt(Val(r.Cells(JOURNAL1.SSCol.ID).Value)), 0))
+        Next
+        If rows.Count = 0 Then
+            UserMessage.ShowInformation(Me, ProjectResources.Journal_MissingSelectedPlannedTreatment)
+            Exit Sub
+        End If
+        OpusGlobal.Instance().OpenTVR2008(Me, New OpusTVR2008EventArgs(rows, New PatientHandler(GLBPID), claimMode))
+        OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
+    End Sub
+
+    Friend Sub mnuValidateTVR2008_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuValidateTVR2008.Click
+        OpenTVR2008ForChosenRows(OPUS.Main.FKClaimMode.ValidatePreAssessment)
+    End Sub
+    Friend Sub mnuValidateTVR2008_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuValidateTVR2008.Popup
+        mnuValidateTVR2008_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPreRequestTVR2008_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPreRequestTVR2008.Click
+        OpenTVR2008ForChosenRows(OPUS.Main.FKClaimMode.PreAssessmentValidateSubmit)
+    End Sub
+    Friend Sub mnuPreRequestTVR2008_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPreRequestTVR2008.Popup
+        mnuPreRequestTVR2008_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPreRequestSTBTVR2008_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPreRequestSTBTVR2008.Click
+        OpenTVR2008ForChosenRows(OPUS.Main.FKClaimMode.PreAssessmentSTBValidateSubmit)
+    End Sub
+    Friend Sub mnuPreRequestSTBTVR2008_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPreRequestSTBTVR2008.Popup
+        mnuPreRequestSTBTVR2008_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuValidateTVR20082_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuValidateTVR20082.Click
+        OpenTVR2008ForChosenRows(OPUS.Main.FKClaimMode.ValidateOnly)
+    End Sub
+#End Region
+End Class
