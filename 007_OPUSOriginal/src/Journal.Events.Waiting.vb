@@ -329,13 +329,6 @@ Partial Public Class Journal
         mnuGetPreRequest_Click(eventSender, eventArgs)
     End Sub
 
-    ' The row's pre-request printed again, as frmHenvList reprints it: waits for Svensk.PrintSEPreRequest (Svensk.6.Forms.vb).
-    Friend Sub mnuPrintPreRequest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintPreRequest.Click
-        Svensk.PrintSEPreRequest(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value))
-    End Sub
-    Friend Sub mnuPrintPreRequest_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintPreRequest.Popup
-        mnuPrintPreRequest_Click(eventSender, eventArgs)
-    End Sub
 
     ' Every invoice of the row's visit (its FaktID), by country: waits for Norsk.NoPrintAll (Norsk.26.Forms.vb) and
     ' modFinsk.FiPrintAll (modFinsk.Forms.vb); Svensk.SEPrintAll builds.
@@ -405,6 +398,30 @@ Partial Public Class Journal
     End Sub
     Friend Sub mnuKjOrtBehAvtale_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuKjOrtBehAvtale.Popup
         mnuKjOrtBehAvtale_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The status history of the row's pre-request (its SEPreRequestID in RefTBID), as frmHenvList's pre-request list shows
+    ' it (FaktHist, type 3): waits for FaktHist (RALLAVIK/Original, left out).
+    Friend Sub mnuSEFHPStatusHistory_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSEFHPStatusHistory.Click
+        Dim aFaktHist As New FaktHist
+        aFaktHist.intType = 3
+        aFaktHist.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        aFaktHist.ShowDialog()
+    End Sub
+    Friend Sub mnuSEFHPStatusHistory_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSEFHPStatusHistory.Popup
+        mnuSEFHPStatusHistory_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The examination form of the performed print menu (its Finnish SV3 submenu is emptied for the other countries, so the
+    ' item itself is clicked): a line of code 22250, for which InitNyJrLn opens frmExaminationRpt(FI).
+    Friend Sub mnuExaminationForm_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExaminationForm.Click
+        InitNyJrLn(22250, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' Extraction of a superfluous tooth: a line of code 29860 (the code whose tooth 022's SjukraSuperfluousHelper gives its
+    ' suffix), as the other menus add their codes through InitNyJrLn.
+    Friend Sub mnuExSuperfluousTooth_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExSuperfluousTooth.Click
+        InitNyJrLn(29860, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
 #End Region

@@ -5684,7 +5684,7 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From Journal.8.vb; waits for: 'modDigitalNorrador' is not declared. It may be inaccessible due to its protection level.
+    ' From Journal.8.vb; waits for: 'ShowImageList' is not declared (stands nowhere; modDigitalNorrador builds, re-checked s7-M).
     ''' <summary>
     ''' With movePaneOnly it only recentres pic2, and PanelImaging beside it, when both objPas.KjOrt
     ''' and objWkr.KjOrt are set, and starts no imaging.

@@ -67,5 +67,13 @@ Partial Public Class Journal
     Friend Sub mnuValidateTVR20082_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuValidateTVR20082.Click
         OpenTVR2008ForChosenRows(OPUS.Main.FKClaimMode.ValidateOnly)
     End Sub
+
+    ' The row's pre-request (SEPreRequestID in RefTBID) printed again, as frmHenvList's pre-request list reprints it.
+    Friend Sub mnuPrintPreRequest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintPreRequest.Click
+        Svensk.PrintSEPreRequest(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value))
+    End Sub
+    Friend Sub mnuPrintPreRequest_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintPreRequest.Popup
+        mnuPrintPreRequest_Click(eventSender, eventArgs)
+    End Sub
 #End Region
 End Class

@@ -203,6 +203,9 @@ namespace OPUS.UI.General
         NoETK,
         // 007's modAReports.PrintAb (a subscription agreement) prints with this type; new.
         Abonnement,
+        // 007's Svensk.PrintSEPreRequest/PrintSEPreRequestCost print the Swedish pre-request on the multifunction printer
+        // profile with it; no value in the first commit: new.
+        Multifunksjon,
         // 032's merge wizard (ctrlWizard5MergeReport) shows its report to print or preview: the PrintPreview type.
         PrintOrPreview = PrintPreview,
         // 055's frmToday prints today's list after asking the user, or previews it: the same type.
