@@ -35,10 +35,6 @@ Partial Public Class Journal
         For Each r As DataGridViewRow In DV.Rows
             If CBool(r.Tag) Then rows.Add(New OpusTVR2008ClassType(CInt(Val(r.Cells(JOURNAL1.SSCol.ID).Value)), 0))
         Next
-        If rows.Count = 0 Then
-            UserMessage.ShowInformation(Me, ProjectResources.Journal_MissingSelectedPlannedTreatment)
-            Exit Sub
-        End If
         OpusGlobal.Instance().OpenTVR2008(Me, New OpusTVR2008EventArgs(rows, New PatientHandler(GLBPID), claimMode))
         OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
     End Sub
