@@ -62,7 +62,10 @@ namespace OPUS.UI.General
 		// frmRptFDoctorCert2's designer; likewise General.
 		LongString = General,
 		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
-		Control = General
+		Control = General,
+		// new (s7-b): 007's HenvNy and frmEpicrisis designers; likewise General. String_Renamed (frmExaminationRpt's
+		// designer) is String under its VB upgrade name.
+		que01 = General, Tekst = General, String_Renamed = String
 	}
 
 	/// <summary>

@@ -37,7 +37,9 @@ namespace OPUS.Global
         // 032's CustomerUI opens the social-insurance-office search with this type; the first commit gives it no value: new.
         Web = 3,
         // The name that 007's UpgradeSupport/MainOpus, 006 and 032's frmSearch use for the standard search.
-        Normal = Standard
+        Normal = Standard,
+        // 007's frmEpicrisis opens the receiver and copy-to searches with no special type: the standard search (s7-b).
+        None = Standard
     }
 
     public enum enumCustomerChangedType

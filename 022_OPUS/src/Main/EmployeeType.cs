@@ -27,6 +27,12 @@ namespace OPUS.Main
         Tannlege = Dentist,
         Tannpleier = DentalHygienist,
         Engangsstønad = Dentist,
-        Helsesøster = DentalHygienist
+        Helsesøster = DentalHygienist,
+        // 007's frmExaminationRptFI fills the provider from a dental employee (beside the hygienist): the dentist (s7-b).
+        Dental = Dentist,
+        // new (s7-b): 007's frmExaminationRptFiSv3 lets these two types (beside the receptionist) fill the Finnish SV3 form;
+        // they stand nowhere: unused numbers.
+        SpecialisttandlakareOrParamedicinsktPersonal = 14,
+        Sv3TreatmentReceptionist = 15
     }
 }

@@ -310,7 +310,11 @@ namespace OPUS.Main
         PatientRecall = 67108864,
         // 055's rptRecallCard: the same Norwegian type, whose recall cards take the report texts (type 100) of the
         // card's business, as the form takes the active business's.
-        DentalPro = PatientRecall
+        DentalPro = PatientRecall,
+        // 007's HenvNy places a recipient button otherwise in the Helse Øst type, frmEpicrisis names the referring dentist
+        // as a doctor in the dental-education type (s7-b); they stand nowhere: new bits.
+        Helse_Øst = 134217728,
+        DentEdu = 268435456
     }
 
     [Serializable]

@@ -497,7 +497,13 @@ namespace OPUS.Main
         CreateToothAutomatically = CreateTooths,
         SoskenModeration = SoskenModerasjon,
         XrayWarning = AlertXray,
-        XrayWeeks = AlertXrayNumberOfWeeks
+        XrayWeeks = AlertXrayNumberOfWeeks,
+        // 007's Journal.InitNyJrLn (s7-b): the warning when a treatment is registered on teeth with no diagnosis in the
+        // last year is frmOpJour's "warning if diagnosis is not registered" (AlertDiagnose) under another name.
+        DocAlertNyJrLn = AlertDiagnose,
+        // new (s7-b): InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once,
+        // when this is set; no window sets it and the first commit gives it no value: an unused number.
+        ShowDocLineSepWin = 902
     }
 
     /// <summary>
