@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: Journal's handlers written for the shared EVENTS list (issue 14) that wait, like the members they call,
-' in Journal.Gaps.vb/Journal.Forms.vb: InitNyJrLn (frmJrLinje and the forms its comment names), VelgFraBase (DV.BeginInit; through IterateJournalRows, ProcessJournalRow: 062's Sykemelding, 023's cls_HELFO),
+' in Journal.Gaps.vb/Journal.Forms.vb: InitNyJrLn (frmJrLinje's LoadForm/Lagre, 032's EArchiveFunctions and the rest its comment names; the windows it opens build since s7-b), VelgFraBase (DV.BeginInit; through IterateJournalRows, ProcessJournalRow: 062's Sykemelding, 023's cls_HELFO),
 ' ShowRightClickMenu (Permission.ElderixDoChangeJournal), cmdStart_Action, ResizeXrayPanel, UpgradeSupport.CheckPassword, VisTenner, MotEpikrise_Click/OpenReceivedReferal
 ' (frmMottaHenvisning), the remittance and dialogue members (RemittanceFormModesEnum, DialogueStatusEnum members),
 ' and frm_rptJournal (stands nowhere).

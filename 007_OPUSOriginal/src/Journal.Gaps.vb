@@ -2240,7 +2240,7 @@ Partial Public Class Journal
         End Try
     End Sub
 
-    ' From Journal.16.vb; waits for: 'DocAlertNyJrLn' is not a member of 'RecordSettings'. (Also: the forms frmJrLinje, frmEpicrisis, HenvNy, frmExaminationRpt/FI/FiSv3, frm_rptEndo; RecordSettings.ShowDocLineSepWin; 032's EArchiveFunctions and ExaminationFormObject; the e-prescription helpers; members of this piece.)
+    ' From Journal.16.vb; waits for (re-checked s7-b, the windows it opens and RecordSettings.DocAlertNyJrLn/ShowDocLineSepWin build now): 'EArchiveFunctions' is not a member of 'OPUS.UI.Main' (left out of 032). (Also: frmJrLinje's LoadForm and Lagre, which wait in frmJrLinje.Waiting.vb, and its private Tn; IsCombiSelectionSurfaceAndRoot, AddComboBoxToothItem, ExaminationFormType and PrintKelaSV3 stand nowhere; GetEPrescriptions (this piece, the e-prescription adapter of 021); PrintPerio (modPerio.Forms.vb).)
     Private Sub InitNyJrLn(ByVal HovedKode As Short, ByVal TilleggsKode As Short, ByVal arrSurfaceIndex() As Integer, Optional ByVal bVelgFraBase As Boolean = False, Optional ByVal CodeY As Short = 0, Optional ByVal TreatmentGUID As Guid = Nothing, Optional ByRef checkIfToothOrSurfaceSelectedForMacro As Byte = 0, _
                      Optional ByVal NumberOfTreatments As Integer = 1, _
                      Optional ByVal refDate As Date? = Nothing)
