@@ -296,6 +296,40 @@ Partial Friend Class HenvNy
         Call MinusKomm()
     End Sub
 
+    Private Sub cmdPlussKat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPlussKat.Click
+        Dim frmSok As New frmTilknytt
+        Dim i As Short
+        Dim pID As Integer
+        ' GLBLong holds the saved referral ID. It is kept here, zeroed before the dialog and
+        ' restored at the end. A value above 0 after the dialog counts as a selection.
+        pID = GLBLong
+        GLBLong = 0
+        GLBString = ""
+        'UPGRADE_WARNING: Couldn't resolve default property of object frmSok.Text. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
+        frmSok.Text = "Grupper"
+        'UPGRADE_WARNING: Couldn't resolve default property of object frmSok.FeltNavn. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
+        frmSok.FeltNavn = "Gruppe"
+        'UPGRADE_WARNING: Couldn't resolve default property of object frmSok.Tabell. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
+        frmSok.Tabell = "Pasgrupper"
+        'UPGRADE_WARNING: Couldn't resolve default property of object frmSok.TabellLnk. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
+        frmSok.TabellLnk = "LNKPasGrupper"
+        frmSok.ShowDialog()
+        If GLBLong > 0 Then
+            For i = 0 To frmSok.lst.Items.Count - 1
+                If frmSok.lst.GetSelected(i) Then
+                    ' Each selected row keeps its text and its ItemData, and removing a group
+                    ' becomes possible once one is added.
+                    lstGruppe.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(VB6.GetItemString(frmSok.lst, i), VB6.GetItemData(frmSok.lst, i)))
+                    cmdMinusKat.Enabled = True
+                End If
+            Next i
+        End If
+        frmSok.Close()
+        frmSok = Nothing
+        GLBLong = pID
+        GLBString = ""
+    End Sub
+
     Private Sub cmdPlussKomm_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPlussKomm.Click
         Dim kommuneCode, kommuneName As String
         Dim frm As New frmSelect With {.Text = "Hent kommune"}

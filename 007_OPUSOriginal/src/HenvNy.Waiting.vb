@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of HenvNy.3.vb and HenvNy.4.vb; they wait for what stands nowhere: PrintHenvisning (the referral's print), the group picker frmTilknytt (left out with the frm* forms), 009 SearchType.DblClick/Navn and 022 ActorType.Lege/Klinisk_avdeling/Fagperson (the recipient searches).
+' Left out: members moved unchanged out of HenvNy.3.vb and HenvNy.4.vb; they wait for what stands nowhere: PrintHenvisning (the referral's print), 009 SearchType.DblClick/Navn and 022 ActorType.Lege/Klinisk_avdeling/Fagperson (the recipient searches).
 Partial Friend Class HenvNy
 
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
@@ -13,40 +13,6 @@ Partial Friend Class HenvNy
             ErrMod.VisErr(Me, ex, "HenvNy, cmdPrint_Click")
             Err.Clear()
         End Try
-    End Sub
-
-    Private Sub cmdPlussKat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPlussKat.Click
-        Dim frmSok As New frmTilknytt
-        Dim i As Short
-        Dim pID As Integer
-        ' GLBLong holds the saved referral ID. It is kept here, zeroed before the dialog and
-        ' restored at the end. A value above 0 after the dialog counts as a selection.
-        pID = GLBLong
-        GLBLong = 0
-        GLBString = ""
-        'UPGRADE_WARNING: Couldn't resolve default property of object frmSok.Text. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-        frmSok.Text = "Grupper"
-        'UPGRADE_WARNING: Couldn't resolve default property of object frmSok.FeltNavn. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-        frmSok.FeltNavn = "Gruppe"
-        'UPGRADE_WARNING: Couldn't resolve default property of object frmSok.Tabell. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-        frmSok.Tabell = "Pasgrupper"
-        'UPGRADE_WARNING: Couldn't resolve default property of object frmSok.TabellLnk. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-        frmSok.TabellLnk = "LNKPasGrupper"
-        frmSok.ShowDialog()
-        If GLBLong > 0 Then
-            For i = 0 To frmSok.lst.Items.Count - 1
-                If frmSok.lst.GetSelected(i) Then
-                    ' Each selected row keeps its text and its ItemData, and removing a group
-                    ' becomes possible once one is added.
-                    lstGruppe.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(VB6.GetItemString(frmSok.lst, i), VB6.GetItemData(frmSok.lst, i)))
-                    cmdMinusKat.Enabled = True
-                End If
-            Next i
-        End If
-        frmSok.Close()
-        frmSok = Nothing
-        GLBLong = pID
-        GLBString = ""
     End Sub
 
     Private Sub pbTil_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbTil.Click
