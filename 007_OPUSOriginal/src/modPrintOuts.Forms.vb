@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of modPrintOuts.vb; they wait for the forms HenvNy, frm_Tekniker, frm_TraumeD, frm_TraumeU, frm_rptEndo, frm_rptJournal (issue 14); members of left-out code PrintEpicrisis2, PrintParod, modGeneral.PrintReport; OpusSettingCategory/OpusSettingNumber and PrintType.GENERAL stand nowhere.
+' Left out: members moved unchanged out of modPrintOuts.vb; they wait for the forms frm_Tekniker, frm_TraumeD, frm_TraumeU, frm_rptJournal (issue 14; PrintEpicrisisEndo and PrintReferrals stand in modPrintOuts.vb again since HenvNy and frm_rptEndo build, s7-b); members of left-out code PrintEpicrisis2, PrintParod, modGeneral.PrintReport; OpusSettingCategory/OpusSettingNumber and PrintType.GENERAL stand nowhere.
 Imports System.Data.SqlClient
 Imports OPUS.BusinessLogic
 Imports OPUS.Data.Main
@@ -62,69 +62,6 @@ Partial Module modPrintOuts
 
     rs.Close()
     rs = Nothing
-
-  End Sub
-
-  Private Sub PrintEpicrisisEndo()
-    Dim sSQL As String
-    Dim rs As ADODB.Recordset
-
-    sSQL = "SELECT RefTBID FROM Journal WHERE Kode IN (22801) AND PID = " & GLBPID
-    rs = New ADODB.Recordset
-
-    rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-    If rs.EOF = False Then
-      While rs.EOF = False
-
-        ' The default instance is cleared after each print, not reused across records.
-        Dim FrmRptEndo As frm_rptEndo = frm_rptEndo.DefInstance
-
-        FrmRptEndo.ID = rs.Fields("RefTBID").Value
-        FrmRptEndo.cmdOK.PerformClick()
-
-        frm_rptEndo.DefInstance = Nothing
-
-        rs.MoveNext()
-      End While
-    End If
-
-    rs.Close()
-    rs = Nothing
-    GLBLong = 0
-    GLBEndoID = Nothing
-
-  End Sub
-
-  Public Sub PrintReferrals()
-
-    Dim sSQL As String
-    Dim rs As ADODB.Recordset
-    sSQL = "SELECT Kode, RefTBID FROM Journal WHERE Kode IN (" & 22100 & ", " & 29399 & ") AND PID = " & GLBPID
-    rs = New ADODB.Recordset
-    rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-    If rs.EOF = False Then
-      While rs.EOF = False
-        Dim oHenvNy As New HenvNy
-        ' Only code 29399 sets oKode. Rows with 22100 leave it at the value a new HenvNy starts
-        ' with.
-        If rs.Fields("kode").Value = CShort(29399) Then
-          oHenvNy.oKode = 29399
-        End If
-        oHenvNy.ID = IkkeNullInteger(rs.Fields("RefTBID").Value)
-        ' Each referral loads its data before its OK button is clicked, and each row gets its own
-        ' HenvNy.
-        oHenvNy.LoadInfo()
-        oHenvNy.OKPB.PerformClick()
-        oHenvNy = Nothing
-        rs.MoveNext()
-      End While
-    End If
-
-    rs.Close()
-    rs = Nothing
-    ' The shared globals are cleared after all referrals have printed.
-    GLBLong = 0
-    GLBString = ""
 
   End Sub
 
