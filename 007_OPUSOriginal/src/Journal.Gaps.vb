@@ -7055,36 +7055,6 @@ Partial Public Class Journal
         End If
     End Sub
 
-    ' From Journal.frm.4.vb; waits for: 'OpusLanguage' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuGetSv3FormFi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            Dim treatmentId As Integer = CInt(objJr.rs.Fields("RefTBID").Value)
-            ' The form opens only when the language is Finnish. Otherwise the click does nothing
-            ' except reset GLBLong.
-            If OpusLang = OpusLanguage.Finnish Then
-                Dim fExaminationFi As New frmExaminationRptFiSv3(treatmentId, True)
-                fExaminationFi.ShowDialog()
-            End If
-            GLBLong = 0
-        Catch ex As Exception
-            VisErr(Me, ex, "Journal.mnuGetSv3FormFi_Click")
-        End Try
-    End Sub
-
-    ' From Journal.frm.4.vb; waits for: 'OpusLanguage' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuEditSv3FormFi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            Dim treatmentId As Integer = CInt(objJr.rs.Fields("RefTBID").Value)
-            If OpusLang = OpusLanguage.Finnish Then
-                Dim fExaminationFi As New frmExaminationRptFiSv3(treatmentId, False)
-                fExaminationFi.ShowDialog()
-            End If
-            GLBLong = 0
-        Catch ex As Exception
-            VisErr(Me, ex, "Journal.mnuGetSv3FormFi_Click")
-        End Try
-    End Sub
-
     ' From Journal.frm.vb; waits for: 'GetShortText' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Deletes or cancels the current row of objJr.rs. Each check either exits without touching the

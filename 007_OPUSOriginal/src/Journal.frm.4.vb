@@ -164,7 +164,7 @@ Partial Public Class Journal
 
 
 
-    Private Sub mnuPrintSv3FormFi_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mnuPrintSv3FormFi_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPrintSv3FormFi.Click
         Try
             Dim treatmentId As Integer = CInt(objJr.rs.Fields("RefTBID").Value)
 
@@ -175,6 +175,34 @@ Partial Public Class Journal
             GLBLong = 0
         Catch ex As Exception
             VisErr(Me, ex, "Journal.mnuPrintSv3FormFi_Click")
+        End Try
+    End Sub
+
+    Private Sub mnuGetSv3FormFi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGetSv3FormFi.Click
+        Try
+            Dim treatmentId As Integer = CInt(objJr.rs.Fields("RefTBID").Value)
+            ' The form opens only when the language is Finnish. Otherwise the click does nothing
+            ' except reset GLBLong.
+            If OpusLang = OpusLanguage.Finnish Then
+                Dim fExaminationFi As New frmExaminationRptFiSv3(treatmentId, True)
+                fExaminationFi.ShowDialog()
+            End If
+            GLBLong = 0
+        Catch ex As Exception
+            VisErr(Me, ex, "Journal.mnuGetSv3FormFi_Click")
+        End Try
+    End Sub
+
+    Private Sub mnuEditSv3FormFi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEditSv3FormFi.Click
+        Try
+            Dim treatmentId As Integer = CInt(objJr.rs.Fields("RefTBID").Value)
+            If OpusLang = OpusLanguage.Finnish Then
+                Dim fExaminationFi As New frmExaminationRptFiSv3(treatmentId, False)
+                fExaminationFi.ShowDialog()
+            End If
+            GLBLong = 0
+        Catch ex As Exception
+            VisErr(Me, ex, "Journal.mnuGetSv3FormFi_Click")
         End Try
     End Sub
 End Class
