@@ -247,20 +247,6 @@ Partial Friend Class HenvNy
         Return fSaved
     End Function
 
-    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
-        Try
-            ' Only a saved referral can be printed; printing closes the dialog with OK.
-            If _ID <> 0 Then
-                PrintHenvisning(_ID)
-                Me.DialogResult = Windows.Forms.DialogResult.OK
-                Me.Close()
-            End If
-        Catch ex As Exception
-            ErrMod.VisErr(Me, ex, "HenvNy, cmdPrint_Click")
-            Err.Clear()
-        End Try
-    End Sub
-
     Private Sub cmdClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClose.Click
         ' avslutter
         If isDirty Then

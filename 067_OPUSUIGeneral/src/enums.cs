@@ -66,7 +66,10 @@ namespace OPUS.UI.General
 		// new (s7-E): 007's frmJrBehTid designer; likewise General.
 		TextBlankNull = General,
 		// 007's Utestående designer (s7-c); likewise General.
-		NotEditable = General
+		NotEditable = General,
+		// new (s7-b): 007's HenvNy and frmEpicrisis designers; likewise General. String_Renamed (frmExaminationRpt's
+		// designer) is String under its VB upgrade name.
+		que01 = General, Tekst = General, String_Renamed = String
 	}
 
 	/// <summary>

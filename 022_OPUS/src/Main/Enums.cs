@@ -324,7 +324,11 @@ namespace OPUS.Main
         Odontology = 134217728,
         // 062's Sykemelding (CreateSykMeldMsgHead) takes the sender's name from the business's last name in this minor
         // type; stands nowhere: new bit.
-        PN = 268435456
+        PN = 268435456,
+        // 007's HenvNy places a recipient button otherwise in the Helse Øst type, frmEpicrisis names the referring dentist
+        // as a doctor in the dental-education type (s7-b); they stand nowhere: new bits.
+        Helse_Øst = 536870912,
+        DentEdu = 1073741824
     }
 
     [Serializable]
