@@ -2,6 +2,7 @@
 // .5, .6) read and write and that stand nowhere in the first commit. Each has the type its uses require; the
 // controls are the ones InitializeComponent (OpusAppGrid.6.cs) creates.
 using System;
+using System.Collections;
 using System.Drawing;
 using System.Runtime.InteropServices;
 using System.Windows.Forms;
@@ -64,6 +65,7 @@ namespace OPUS.UI.Scheduler
         private bool _privacy;
         private bool _warningIfAppmtOutsideView = true;
         private bool _displayTimeLine = true;
+        private bool _displayPride;
         private bool _displayColumnFooter;
         private bool _displayToolTipColumn = true;
         private bool _displayToolTipColumnDates = true;
@@ -224,6 +226,27 @@ namespace OPUS.UI.Scheduler
         {
             get { return _colorToDisplay; }
             set { _colorToDisplay = value; }
+        }
+
+        /// <summary>The planner's pride bar choice (SchedulerUI's IniPlannerSettings and Colour_Click set it).</summary>
+        public bool DisplayPride
+        {
+            get { return _displayPride; }
+            set { _displayPride = value; }
+        }
+
+        /// <summary>What the grid's time slots are (bookings, working hours, the schedule's bookings): SchedulerUI.SetView sets it per view.</summary>
+        public eBookingsType TimeSlotsContains
+        {
+            get { return _timeSlotsContains; }
+            set { _timeSlotsContains = value; }
+        }
+
+        /// <summary>Whether the bookings show their icons (the tool bar's icon button sets it).</summary>
+        public bool DisplayIconsOnBooking
+        {
+            get { return _displayIconsOnBooking; }
+            set { _displayIconsOnBooking = value; }
         }
 
         public bool DisplayTimeLine
@@ -418,6 +441,30 @@ namespace OPUS.UI.Scheduler
             }
 
             IniGrid();
+        }
+
+        /// <summary>
+        /// Written from the drag's callers (OnDragOver, OnMouseMove): a dragged booking's periods follow it. With a shift
+        /// (the rows the booking moved), each period moves by as many rows; then each period is cut to the booking's rows,
+        /// and a period left without length is dropped, as the booking form trims its periods (frmBooking.RecalculatePeriods).
+        /// </summary>
+        private Booking RecalculatePeriods(Booking booking, int shift = 0)
+        {
+            ArrayList empty = new ArrayList();
+            foreach (Period period in booking.Periods)
+            {
+                period.RowStart += shift;
+                period.RowEnd += shift;
+                if (period.RowEnd > booking.RowEnd)
+                    period.RowEnd = booking.RowEnd;
+                if (period.RowStart < booking.RowStart)
+                    period.RowStart = booking.RowStart;
+                if (period.Duration <= 0)
+                    empty.Add(period);
+            }
+            foreach (Period period in empty)
+                booking.Periods.Remove(period);
+            return booking;
         }
 
         #region Handlers wired by InitializeComponent

@@ -419,5 +419,88 @@ namespace OPUS.UI.Scheduler
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Click predefined bookingblock type.
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void mnuPreBlock_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpusMenuItem selected = (OpusMenuItem)sender;
+                DataRow[] drPreblockModels = objUI.dsPreblockModel.Tables["PreblockModel"].Select("PreblockModelID = " + selected.ItemData.ToString());
+                // If the model id is unknown, the click is ignored.
+                if (drPreblockModels.Length > 0)
+                {
+                    DataRow selectedBookingModel = drPreblockModels[0];
+                    NewPreblock(sender, e, selectedBookingModel);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Sets the state of controls when the booking, workingHour or task
+        /// list is hidden or not
+        /// </summary>
+        /// <param name="visible">State of HideBookingList</param>
+        private void HideControls(bool visible)
+        {
+            // Here visible means the booking list is hidden. Collapsing Panel2 hides the working
+            // pane, and all day-range and navigation buttons follow that same flag.
+            this.frmScheduler.splitGridWorkingPane.Panel2Collapsed = visible;
+            if (!visible)
+            {
+                // _loadingData is set while the checkbox changes so its handler does not react. It
+                // is cleared before LoadEmployees, which skips loading while the flag is set.
+                _loadingData = true;
+                this.frmScheduler.chkAcceptRecall.Checked = (bool)objUI.groupSettings[PlannerSettings.Diary_AcceptRecall].Value;
+                this.frmScheduler.toolStripButtonWeek.Visible = false;
+                _loadingData = false;
+                LoadEmployees();
+                LoadSchemaBatch();
+                SetLastWorkPeriodInfo();
+            }
+            else
+            {
+                // When the pane is hidden, the colleague list is emptied and the week button
+                // follows the classic work-hours setting.
+                this.frmScheduler.chkLstEmployee.Items.Clear();
+                this.frmScheduler.toolStripButtonWeek.Visible = (bool)objUI.groupSettings[PlannerSettings.UseClassicWorkHoursView].Value;
+            }
+            this.frmScheduler.toolStripButton10day.Visible = visible;
+            this.frmScheduler.toolStripButton1day.Visible = visible;
+            this.frmScheduler.toolStripButton20day.Visible = visible;
+            this.frmScheduler.toolStripButton2day.Visible = visible;
+            this.frmScheduler.toolStripButton30day.Visible = visible;
+            this.frmScheduler.toolStripButton3day.Visible = visible;
+            this.frmScheduler.toolStripButton4day.Visible = visible;
+            this.frmScheduler.toolStripButton5day.Visible = visible;
+            this.frmScheduler.toolStripButton6day.Visible = visible;
+            this.frmScheduler.toolStripButton7day.Visible = visible;
+            this.frmScheduler.toolStripButton8day.Visible = visible;
+            this.frmScheduler.toolStripButton9day.Visible = visible;
+            this.frmScheduler.toolStripSeparator1.Visible = visible;
+            this.frmScheduler.toolStripSeparator2.Visible = visible;
+            this.frmScheduler.toolStripButtonNextDay.Visible = visible;
+            this.frmScheduler.toolStripButtonNextMonth.Visible = visible;
+            this.frmScheduler.toolStripButtonNextView.Visible = visible;
+            this.frmScheduler.toolStripButtonPrevDay.Visible = visible;
+            this.frmScheduler.toolStripButtonPrevMonth.Visible = visible;
+            this.frmScheduler.toolStripButtonPrevView.Visible = visible;
+            this.frmScheduler.toolStripButtonSearch.Visible = visible;
+            this.frmScheduler.toolStripSeparator3.Visible = visible;
+            this.frmScheduler.toolStripButtonClock.Visible = visible;
+            this.frmScheduler.toolStripButtonHideBookings.Visible = visible;
+            this.frmScheduler.toolStripButtonPrivacy.Visible = visible;
+            this.frmScheduler.toolStripButtonWaitingList.Visible = visible;
+            this.frmScheduler.toolStripDropDownButtonColour.Visible = visible;
+            this.frmScheduler.toolStripSeparator4.Visible = visible;
+        }
     }
 }

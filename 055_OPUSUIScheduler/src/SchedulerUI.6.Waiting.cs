@@ -6,12 +6,9 @@
 //   private bool frmSearch_BookSearchedTime(object sender)  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
 //   private bool SearchFreeBlock(object sender, OpusSearchBookingEventArgs e)  --  CS0266: Cannot implicitly convert type 'int' to 'byte'. An explicit conversion exists (are you missing a cast?)
 //   private void PrintAbsentee(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'PrintAbsenteeLetter' and no accessible extension method 'PrintAbsenteeLetter' accepting a first argument of type 'UIScheduler' could be found (are you missing a using directive or an assembly reference?)
-//   private void DeletePreblock_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblock' and no accessible extension method 'DeletePreblock' accepting a first argument of type 'UIScheduler' could be found (are you missing a using directive or an assembly reference?)
-//   private void DeletePreblockSerie_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'DeletePreblockSerie' and no accessible extension method 'DeletePreblockSerie' accepting a first argument of type 'UIScheduler' could be found (are you missing a using directive or an assembly reference?)
 //   private void EditPreDef_Click(object sender, System.EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenBookingModel' and no accessible extension method 'OpenBookingModel' accepting a first argument of type 'UIScheduler' could be found
 //   private void DisplaySearch()  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
 //   private bool FreeAppmtBlockSearched(object sender, OpusSearchBookingEventArgs e)  --  CS0103: The name 'SearchFreeBlock' does not exist in the current context
-//   private void SwitchPlanner_Click(object sender, System.EventArgs e)  --  CS0103: The name 'SetPlanner' does not exist in the current context
 using System;
 using System.Data;
 using System.Windows.Forms;
@@ -394,24 +391,6 @@ namespace OPUS.UI.Scheduler
 			_appGrid.ResetBlocking();
 		}
 
-		private void DeletePreblock_Click(object sender, System.EventArgs e)
-		{
-			objUI.DeletePreblock(frmScheduler, (PreBlock)_selectedTimeSlot);
-			_selectedTimeSlot = null;
-			_appGrid.UnSelectBooking();
-			_appGrid.ResetBlocking();
-		}
-
-		private void DeletePreblockSerie_Click(object sender, System.EventArgs e)
-		{
-			objUI.DeletePreblockSerie(frmScheduler, (PreBlock)_selectedTimeSlot);
-			_selectedTimeSlot = null;
-			_appGrid.UnSelectBooking();
-			_appGrid.ResetBlocking();
-			// Removing a whole series touches many dates, so the bookings are reloaded.
-			PopulateBookings(true,true,true);
-		}
-
 		private void EditPreDef_Click(object sender, System.EventArgs e)
 		{
 			_objUI.OpenBookingModel(frmScheduler);
@@ -603,17 +582,5 @@ namespace OPUS.UI.Scheduler
 			}
 		}
 
-		private void SwitchPlanner_Click(object sender, System.EventArgs e)
-		{
-			// Swaps the current and previous planner so a repeated click toggles between them. A
-			// zero ID means no previous planner exists.
-			if(_lastPlannerID != 0 && _lastPlannerID != _objUI.plannerID)
-			{
-				int oldPlanner = _objUI.plannerID;
-				_objUI.plannerID = _lastPlannerID;
-				_lastPlannerID = oldPlanner;
-				SetPlanner();
-			}
-		}
     }
 }

@@ -404,5 +404,36 @@ namespace OPUS.UI.Scheduler
 			_appGrid.UnSelectBooking();
 			_appGrid.ResetBlocking();
 		}
+
+		private void SwitchPlanner_Click(object sender, System.EventArgs e)
+		{
+			// Swaps the current and previous planner so a repeated click toggles between them. A
+			// zero ID means no previous planner exists.
+			if(_lastPlannerID != 0 && _lastPlannerID != _objUI.plannerID)
+			{
+				int oldPlanner = _objUI.plannerID;
+				_objUI.plannerID = _lastPlannerID;
+				_lastPlannerID = oldPlanner;
+				SetPlanner();
+			}
+		}
+
+		private void DeletePreblock_Click(object sender, System.EventArgs e)
+		{
+			objUI.DeletePreblock(frmScheduler, (PreBlock)_selectedTimeSlot);
+			_selectedTimeSlot = null;
+			_appGrid.UnSelectBooking();
+			_appGrid.ResetBlocking();
+		}
+
+		private void DeletePreblockSerie_Click(object sender, System.EventArgs e)
+		{
+			objUI.DeletePreblockSerie(frmScheduler, (PreBlock)_selectedTimeSlot);
+			_selectedTimeSlot = null;
+			_appGrid.UnSelectBooking();
+			_appGrid.ResetBlocking();
+			// Removing a whole series touches many dates, so the bookings are reloaded.
+			PopulateBookings(true,true,true);
+		}
 	}
 }

@@ -2,9 +2,6 @@
 // Moved unchanged from SchedulerUI.7.cs; each member with its first error:
 //   private void MoveAllPatient(object sender, EventArgs e)  --  CS0103: The name 'ShowMoveAllOverlay' does not exist in the current context
 //   private void MoveAllClinic(object sender, EventArgs e)  --  CS0103: The name 'ShowMoveAllOverlay' does not exist in the current context
-//   private void MoveWorkingHour(object sender, EventArgs e)  --  CS1739: The best overload for 'ActivateDragFromOutside' does not have a parameter named 'moveAllDay'
-//   private void MoveDayWorkingHour(object sender, EventArgs e)  --  CS1739: The best overload for 'ActivateDragFromOutside' does not have a parameter named 'moveAllDay'
-//   private void MoveAppmnt(bool isAllDay)  --  CS1739: The best overload for 'ActivateDragFromOutside' does not have a parameter named 'moveAllDay'
 //   private void Repeat(object sender, EventArgs e)  --  CS0117: 'eRepeatWorkingHours' does not contain a definition for 'RepeatOneWeek'
 //   private void RepeatNotWeekend(object sender, EventArgs e)  --  CS0117: 'eRepeatWorkingHours' does not contain a definition for 'RepeatOneWeekNotWithinWeekend'
 //   private void cmdRepeatWeek(object sender, EventArgs e)  --  CS0117: 'eSchedulerView' does not contain a definition for 'Resource'
@@ -12,10 +9,6 @@
 //   private void GetWaitingList()  --  CS0117: 'WaitingListDataSelection' does not contain a definition for 'OnlyForProvidingResource'
 //   private void gridWaitingList_InitializeRow(object sender, InitializeRowEventArgs e)  --  CS0246: The type or namespace name 'GridItemBase' could not be found (are you missing a using directive or an assembly reference?)
 //   private void ActorChanged(object sender, OpusCustomerChangedEventArgs e)  --  CS0117: 'OpusCountry' does not contain a definition for 'Qatar'
-//   private void MovePatient(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
-//   private void MoveClinic(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
-//   private void MoveIncorrect(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
-//   private void MoveDay(object sender, EventArgs e)  --  CS0103: The name 'MoveAppmnt' does not exist in the current context
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -61,41 +54,6 @@ namespace OPUS.UI.Scheduler
 		_movingClinic = true;
 		MoveAppmnt(isAllDay: false);
 		ShowMoveAllOverlay();
-	}
-
-	private void MoveWorkingHour(object sender, EventArgs e)
-	{
-		frmScheduler.toolStripButtonCancelMovement.Visible = true;
-		frmScheduler.toolStripButtonSearch.Tag = "movement";
-		_appGrid.ActivateDragFromOutside((WorkingHour)(object)_selectedTimeSlot, _selectedTimeSlot.Column, moveAllDay: false);
-	}
-
-	private void MoveDayWorkingHour(object sender, EventArgs e)
-	{
-		frmScheduler.toolStripButtonCancelMovement.Visible = true;
-		frmScheduler.toolStripButtonSearch.Tag = "movement";
-		_appGrid.ActivateDragFromOutside((WorkingHour)(object)_selectedTimeSlot, _selectedTimeSlot.Column, moveAllDay: true);
-	}
-
-	private void MoveAppmnt(bool isAllDay)
-	{
-		// The same-day warning is shown before the whole-day question and before any drag begins.
-		ShowSameDayWarningIfNeeded((Booking?)_selectedTimeSlot);
-		if (!isAllDay)
-		{
-			frmScheduler.toolStripButtonCancelMovement.Visible = true;
-			frmScheduler.toolStripButtonSearch.Tag = "movement";
-			_appGrid.ActivateDragFromOutside((Booking)_selectedTimeSlot, ((Booking)_selectedTimeSlot).Column, moveAllDay: false);
-			return;
-		}
-		// A whole-day move starts only if the user answers Yes. Otherwise nothing changes,
-		// including the cancel button.
-		if (UserMessage.ShowQuestion(Properties.Resources.frmScheduler_MoveWholeDay) == DialogResult.Yes)
-		{
-			frmScheduler.toolStripButtonCancelMovement.Visible = true;
-			frmScheduler.toolStripButtonSearch.Tag = "movement";
-			_appGrid.ActivateDragFromOutside((Booking)_selectedTimeSlot, ((Booking)_selectedTimeSlot).Column, moveAllDay: true);
-		}
 	}
 
 	private void Repeat(object sender, EventArgs e)
@@ -351,27 +309,5 @@ namespace OPUS.UI.Scheduler
 	}
 
 
-	private void MovePatient(object sender, EventArgs e)
-	{
-		_movingPatient = true;
-		MoveAppmnt(isAllDay: false);
-	}
-
-	private void MoveClinic(object sender, EventArgs e)
-	{
-		_movingClinic = true;
-		MoveAppmnt(isAllDay: false);
-	}
-
-	private void MoveIncorrect(object sender, EventArgs e)
-	{
-		_movingIncorrect = true;
-		MoveAppmnt(isAllDay: false);
-	}
-
-	private void MoveDay(object sender, EventArgs e)
-	{
-		MoveAppmnt(isAllDay: true);
-	}
     }
 }

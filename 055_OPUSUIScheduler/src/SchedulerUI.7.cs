@@ -381,4 +381,62 @@ public partial class SchedulerUI : BaseUI
 		((Control)frmScheduler).Left = 205;
 		objUI.OpenEmployeeDay(frmScheduler);
 	}
+
+	private void MoveWorkingHour(object sender, EventArgs e)
+	{
+		frmScheduler.toolStripButtonCancelMovement.Visible = true;
+		frmScheduler.toolStripButtonSearch.Tag = "movement";
+		_appGrid.ActivateDragFromOutside((WorkingHour)(object)_selectedTimeSlot, _selectedTimeSlot.Column, moveAllDay: false);
+	}
+
+	private void MovePatient(object sender, EventArgs e)
+	{
+		_movingPatient = true;
+		MoveAppmnt(isAllDay: false);
+	}
+
+	private void MoveIncorrect(object sender, EventArgs e)
+	{
+		_movingIncorrect = true;
+		MoveAppmnt(isAllDay: false);
+	}
+
+	private void MoveDayWorkingHour(object sender, EventArgs e)
+	{
+		frmScheduler.toolStripButtonCancelMovement.Visible = true;
+		frmScheduler.toolStripButtonSearch.Tag = "movement";
+		_appGrid.ActivateDragFromOutside((WorkingHour)(object)_selectedTimeSlot, _selectedTimeSlot.Column, moveAllDay: true);
+	}
+
+	private void MoveDay(object sender, EventArgs e)
+	{
+		MoveAppmnt(isAllDay: true);
+	}
+
+	private void MoveClinic(object sender, EventArgs e)
+	{
+		_movingClinic = true;
+		MoveAppmnt(isAllDay: false);
+	}
+
+	private void MoveAppmnt(bool isAllDay)
+	{
+		// The same-day warning is shown before the whole-day question and before any drag begins.
+		ShowSameDayWarningIfNeeded((Booking?)_selectedTimeSlot);
+		if (!isAllDay)
+		{
+			frmScheduler.toolStripButtonCancelMovement.Visible = true;
+			frmScheduler.toolStripButtonSearch.Tag = "movement";
+			_appGrid.ActivateDragFromOutside((Booking)_selectedTimeSlot, ((Booking)_selectedTimeSlot).Column, moveAllDay: false);
+			return;
+		}
+		// A whole-day move starts only if the user answers Yes. Otherwise nothing changes,
+		// including the cancel button.
+		if (UserMessage.ShowQuestion(Properties.Resources.frmScheduler_MoveWholeDay) == DialogResult.Yes)
+		{
+			frmScheduler.toolStripButtonCancelMovement.Visible = true;
+			frmScheduler.toolStripButtonSearch.Tag = "movement";
+			_appGrid.ActivateDragFromOutside((Booking)_selectedTimeSlot, ((Booking)_selectedTimeSlot).Column, moveAllDay: true);
+		}
+	}
 }

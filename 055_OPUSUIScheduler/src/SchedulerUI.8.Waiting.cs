@@ -1,15 +1,10 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.8.cs; each member with its first error:
 //   private void gridWaitingList_MouseDown(object sender, MouseEventArgs e) {  --  CS0117: 'eWatchList' does not contain a definition for 'waitinglist'
-//   private void printSelectedDay() {  --  CS0117: 'PrintType' does not contain a definition for 'PrintAll'
-//   private void printSelectedView() {  --  CS0117: 'PrintType' does not contain a definition for 'PrintAll'
-//   private void printFromTo() {  --  CS0246: The type or namespace name 'frmGetFromToPrint' could not be found (are you missing a using directive or an assembly reference?)
-//   public void SetView(Object sender, EventArgs e) {  --  CS0117: 'eWorkingHourStatus' does not contain a definition for 'Schedule'
 //   private void CreateOrDeleteThankYouForVisitingSms(object sender, EventArgs e) {  --  CS0103: The name 'CreateThankYouForVisitingSms' does not exist in the current context
 //   private void CreateThankYouForVisitingSms() {  --  CS0117: 'SMS_State' does not contain a definition for 'Untestet'
 //   private void CreateBookingConfirmationSms() {  --  CS0117: 'SMS_State' does not contain a definition for 'Untestet'
 //   private void EditPreBlock_Click(object sender, System.EventArgs e) {  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPreblock' and no accessible extension method 'OpenPreblock' accepting a first argument of type 'UIScheduler' could be found
-//   private void PrintScheduler(Object sender, System.EventArgs e) {  --  CS0103: The name 'printSelectedDay' does not exist in the current context
 using System;
 using System.Data;
 using System.Drawing;
@@ -304,186 +299,6 @@ namespace OPUS.UI.Scheduler
 			}
 		}
 
-		private void printSelectedDay() {
-			// Printing needs either a started cell selection or at least one selected time slot.
-			if (_appGrid.SelStartCell.Initialized | _appGrid.SelectedTimeSlots.Count > 0) {
-				string strHeader = "";
-				DateTime selectedDate = DateTime.MinValue;
-                // Selected time slots take precedence over the start cell for the printed date and
-                // header.
-                if (_appGrid.SelectedTimeSlots.Count > 0) {
-                    strHeader = _appGrid.SelectedTimeSlots[0].Date.ToShortDateString();
-                    selectedDate = _appGrid.SelectedTimeSlots[0].Date;
-                }
-                else if (_appGrid.SelStartCell.Date == DateTime.MinValue)
-                {
-				    if(_appGrid.SelectedTimeSlots.Count > 0)
-                    {
-                        strHeader = _appGrid.SelectedTimeSlots[0].Date.ToShortDateString();
-                        selectedDate = _appGrid.SelectedTimeSlots[0].Date;
-                    }
-                }
-                else
-                {
-                    strHeader = _appGrid.SelStartCell.Date.ToShortDateString();
-                    selectedDate = _appGrid.SelStartCell.Date;
-                }
-
-
-				Image img = _appGrid.GetImageForPrint(ePrintOptions.PrintSelectedDay);
-				string epn = "";
-
-				// Notes are refreshed first so that the note header printed for each column of the
-				// chosen date is current.
-				PopulatePlannerNotes();
-				foreach (Column c in _appGrid.Columns) {
-					if (c.Date.Date == selectedDate.Date) {
-						if (c.PlannerNote != "") {
-							epn = epn + c.Header + ": " + c.PlannerNote + Environment.NewLine;
-						}
-					}
-				}
-				if (epn.Length > 0) {
-					epn = Properties.Resources.frmWatchList_gridNotes + Environment.NewLine + epn;
-				}
-
-				// The report receives its own Bitmap copy of the grid image. A null image prints
-				// nothing and gives no message.
-				if (img != null) {
-					Bitmap bmap = new Bitmap(img);
-					PrintUI.PrintReport(new rptSelectedDayImage(ref bmap, strHeader, epn), PrintType.PrintAll);
-				}
-			} else {
-                UserMessage.ShowInformation(Properties.Resources.UIScheduler_WarnNoDayMarked);
-			}
-		}
-
-		private void printSelectedView() {
-			Image img = _appGrid.GetImageForPrint(ePrintOptions.PrintCurrentView);
-
-			if (img != null) {
-				Bitmap bmap = new Bitmap(img);
-				PrintUI.PrintReport(new rptSelectedViewImage(ref bmap), PrintType.PrintAll);
-			}
-		}
-
-		private void printFromTo() {
-			string resourceConcatString = "";
-
-			bool forPlannerPrint = false;
-
-			DateTime fromDate = DateTime.Now;
-			DateTime toDate = DateTime.Now;
-
-			frmGetFromToPrint frmGFT = new frmGetFromToPrint(ref _objUI);
-			if (frmGFT.showDialog(ref fromDate, ref toDate, ref resourceConcatString, ref forPlannerPrint) == DialogResult.OK) {
-				// If no resource was chosen in the dialog, nothing is printed.
-				if (resourceConcatString.Trim() == "") {
-					return;
-				}
-
-				string waitinglist = _objUI.GetResourceConcatString();
-				string markedOrNotMarked = _objUI.GetResourceConcatString();
-				DataSet resultDS = OpusGlobal.Instance().SchedulerWebService.GetBookingForPrint(BookingDataSelection.CustomerProperties | BookingDataSelection.Period, fromDate, toDate, resourceConcatString, waitinglist, false);
-
-				//Get pride symbol
-				foreach (DataRow dr in resultDS.Tables["Period"].Rows) {
-					// Each period row adds a pride symbol and its duration to the Pride column of
-					// its parent row. The parent value grows with every period it owns.
-					DataRow parentDR = dr.GetParentRow("Period");
-
-					string sPride = "";
-					// A space separates the new text from any existing parent value. The symbol
-					// always follows the duration text. For example, a Free2 period of 30 minutes
-					// appends " +30".
-					if (parentDR["Pride"] != System.DBNull.Value) {
-						sPride = " ";
-					}
-					switch ((ePride)Convert.ToInt32(dr["Pride"])) {
-						case ePride.Dentist: {
-								sPride += "/";
-								break;
-							}
-						case ePride.Free1: {
-								// Character 8226 is the bullet character.
-								sPride += ((char)8226).ToString();
-								break;
-							}
-						case ePride.Free2: {
-								sPride += "+";
-								break;
-							}
-						case ePride.Provider1: {
-								sPride += "*";
-								break;
-							}
-						case ePride.Provider2: {
-								sPride += "?";
-								break;
-							}
-					}
-					sPride += dr["PeriodDuration"].ToString();
-					parentDR["Pride"] += sPride;
-				}
-
-				// The added text is only used for the report, so it is committed locally and never
-				// sent back.
-				resultDS.AcceptChanges();
-
-				PrintUI.PrintReport(new OPUS.UI.Scheduler.Reports.rptPatientsFromTo(ref resultDS, fromDate, toDate, forPlannerPrint), PrintType.PrintAll);
-			}
-		}
-
-		public void SetView(Object sender, EventArgs e) {
-
-			// Switches between the working-hours, schedule-bookings and normal booking views. The
-			// time-slot content type is set last to match the view that was chosen.
-			if (frmScheduler.SchedulerView == eSchedulerView.WorkHours) {
-				//Set 'Show Work Hours' -view
-				HideControls(false);
-
-				//Change to weekly view
-				if (frmScheduler.toolStripButtonWeek.Checked == false) {
-					// The work-hours view always shows a full week, so the grid is repopulated
-					// only when the week button was not already checked.
-					ChangeNoOfDays((ToolStripButton)frmScheduler.toolStripButtonWeek);
-					PopulateGrid(false, false, false);
-				}
-			} else if (frmScheduler.SchedulerView == eSchedulerView.ScheduleBookings) {
-				if (_activatedFormFirstTime) {
-					// After the first activation, the cached work periods are cleared so the
-					// working hours are rebuilt from fresh data for the new view.
-					objUI.dsWorkPeriod = null;
-					_appGrid.WorkingHours = objUI.ConvertDataToWorkingHours(objUI.dsWorkPeriod, _appGrid.Columns, true, true, eWorkingHourStatus.Schedule, frmScheduler);
-					PopulateGrid(false, false, false);
-				}
-			} else {
-				foreach (ToolStripItem item in frmScheduler.toolStripDays.Items) {
-					// Restores the day-count button stored in _showNoOfDaysButton when returning
-					// to the booking view.
-					if ((item.Name != null) && (item.Name.Equals(this._showNoOfDaysButton))) {
-                        ((ToolStripButton)item).Checked = true;
-						ChangeNoOfDays((ToolStripButton)item);
-					}
-				}
-				HideControls(true);
-
-				if (_activatedFormFirstTime) {
-					objUI.dsWorkPeriod = null;
-					_appGrid.WorkingHours = objUI.ConvertDataToWorkingHours(objUI.dsWorkPeriod, _appGrid.Columns, true, true, eWorkingHourStatus.Schedule, frmScheduler);
-					PopulateGrid(false, false, false);
-				}
-			}
-
-			if (frmScheduler.SchedulerView == eSchedulerView.WorkHours) {
-				_appGrid.TimeSlotsContains = eBookingsType.WorkingHour;
-			} else if (frmScheduler.SchedulerView == eSchedulerView.ScheduleBookings) {
-				_appGrid.TimeSlotsContains = eBookingsType.ScheduleBookings;
-			} else {
-				_appGrid.TimeSlotsContains = eBookingsType.Booking;
-			}
-		}
-
 		/// <summary>
 		/// Toggles the thank-you message for the selected booking. Bookings without a patient
 		/// (ActorID 0) are ignored.
@@ -629,19 +444,6 @@ namespace OPUS.UI.Scheduler
 			objUI.OpenPreblock(frmScheduler);
 			objUI.GetPreblockModelDynamic();
 			IniInsertMenuPreblock();
-		}
-
-		private void PrintScheduler(Object sender, System.EventArgs e) {
-			if (sender.Equals(frmScheduler.toolStripMenuItemPrintSelectedDay)) {
-				//Print Selected Day
-				printSelectedDay();
-			} else if (sender.Equals(frmScheduler.toolStripMenuItemPrintView)) {
-				//Print Current View
-				printSelectedView();
-			} else if (sender.Equals(frmScheduler.toolStripMenuItemPrintFromTo)) {
-				//Print Patients
-				printFromTo();
-			}
 		}
 
     }

@@ -214,5 +214,317 @@ namespace OPUS.UI.Scheduler
                 }
             }
         }
+
+        /// <summary>
+        /// Builds the scheduler's right-click menu: row height, minutes per row, first visible
+        /// hour, last visible hour, then the insert menus. Each menu item's Tag carries the value
+        /// its click handler applies, so a Tag's type must match the cast in that handler.
+        /// </summary>
+        private void IniMenu()
+        {
+            try
+            {
+                EventHandler rowHeight = new EventHandler(this.mnuXheight_Click);
+                ToolStripMenuItem curr = new ToolStripMenuItem(_resRowHeight);
+                ((ToolStripItem)curr).Tag = "Rowheight";
+                ToolStripMenuItem mnu = new ToolStripMenuItem(GetString("ResText_Auto", "Auto"), null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.heightAuto;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(new ToolStripSeparator());
+                mnu = new ToolStripMenuItem(_resRowHeight + " 1", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height1;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem(_resRowHeight + " 2", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height2;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem(_resRowHeight + " 3", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height3;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem(_resRowHeight + " 4", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height4;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem(_resRowHeight + " 5", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height5;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem(_resRowHeight + " 6", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height6;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem(_resRowHeight + " 7", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height7;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem(_resRowHeight + " 8", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height8;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem(_resRowHeight + " 9", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height9;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem(_resRowHeight + " 10", null, rowHeight);
+                ((ToolStripItem)mnu).Tag = eRowHeight.height10;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                ((ToolStrip)frmScheduler.cmnu).Items.Add(curr);
+                // Runs after the row height items are added, so the item for the current height
+                // can be found and checked.
+                SetMenuRowHeightChecked(null, new EventArgs());
+                ((ToolStrip)frmScheduler.cmnu).Items.Add(new ToolStripSeparator());
+
+                EventHandler minutes = new EventHandler(this.mnuXmin_Click);
+                mnu = new ToolStripMenuItem("5 " + _resMinutesPerRow, null, minutes);
+                 ((ToolStripItem)mnu).Tag = eTimeUnit.minutes05;
+                ((ToolStrip)frmScheduler.cmnu).Items.Add(mnu);
+                mnu = new ToolStripMenuItem("10 " + _resMinutesPerRow, null, minutes);
+                 ((ToolStripItem)mnu).Tag = eTimeUnit.minutes10;
+                ((ToolStrip)frmScheduler.cmnu).Items.Add(mnu);
+                mnu = new ToolStripMenuItem("15 " + _resMinutesPerRow, null, minutes);
+                 ((ToolStripItem)mnu).Tag = eTimeUnit.minutes15;
+                ((ToolStrip)frmScheduler.cmnu).Items.Add(mnu);
+			    mnu = new ToolStripMenuItem("30 " + _resMinutesPerRow, null, minutes);
+                 ((ToolStripItem)mnu).Tag = eTimeUnit.minutes30;
+                ((ToolStrip)frmScheduler.cmnu).Items.Add(mnu);
+            
+                // Runs after all four minute items are added, so the one for the current row time
+                // can be checked.
+                SetMenuTimeChecked(null, new EventArgs());
+                ((ToolStrip)frmScheduler.cmnu).Items.Add(new ToolStripSeparator());
+
+                EventHandler start = new EventHandler(this.mnuStart_Click);
+                curr = new ToolStripMenuItem(_resStartTime);
+                ((ToolStripItem)curr).Tag = "Start time";
+                mnu = new ToolStripMenuItem("00:00", null, start);
+                ((ToolStripItem)mnu).Tag = 0;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("01:00", null, start);
+                ((ToolStripItem)mnu).Tag = 60;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("02:00", null, start);
+                ((ToolStripItem)mnu).Tag = 120;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("03:00", null, start);
+                ((ToolStripItem)mnu).Tag = 180;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("04:00", null, start);
+                ((ToolStripItem)mnu).Tag = 240;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("05:00", null, start);
+                ((ToolStripItem)mnu).Tag = 300;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("06:00", null, start);
+                ((ToolStripItem)mnu).Tag = 360;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("07:00", null, start);
+                ((ToolStripItem)mnu).Tag = 420;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("08:00", null, start);
+                ((ToolStripItem)mnu).Tag = 480;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("09:00", null, start);
+                ((ToolStripItem)mnu).Tag = 540;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("10:00", null, start);
+                ((ToolStripItem)mnu).Tag = 600;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("11:00", null, start);
+                ((ToolStripItem)mnu).Tag = 660;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("12:00", null, start);
+                ((ToolStripItem)mnu).Tag = 720;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                ((ToolStrip)frmScheduler.cmnu).Items.Add(curr);
+
+                // The start submenu holds only menu items and no separators, so the typed foreach
+                // and the int cast on Tag hold. Tags are minutes since midnight, so "09:00" is 9 *
+                // 60 = 540. If no Tag equals MinRow in minutes, no start item is checked and
+                // _mnuTimeStartChecked keeps its earlier value.
+                foreach(ToolStripMenuItem item in curr.DropDownItems)
+                {
+                    if(item.GetType() == typeof(ToolStripMenuItem))
+                    {
+                        int itemTags = (int)item.Tag;
+                        if(itemTags == _appGrid.MinRow.ToMinutes)
+                        {
+                            _mnuTimeStartChecked = item;
+                            item.Checked = true;
+                        }
+                    }
+                }
+
+                EventHandler end = new EventHandler(this.mnuEnd_Click);
+                curr = new ToolStripMenuItem(_resEndTime);
+                ((ToolStripItem)curr).Tag = "End time";
+                mnu = new ToolStripMenuItem("13:00", null, end);
+                ((ToolStripItem)mnu).Tag = 780;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("14:00", null, end);
+                ((ToolStripItem)mnu).Tag = 840;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("15:00", null, end);
+                ((ToolStripItem)mnu).Tag = 900;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("16:00", null, end);
+                ((ToolStripItem)mnu).Tag = 960;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("17:00", null, end);
+                ((ToolStripItem)mnu).Tag = 1020;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("18:00", null, end);
+                ((ToolStripItem)mnu).Tag = 1080;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("19:00", null, end);
+                ((ToolStripItem)mnu).Tag = 1140;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("20:00", null, end);
+                ((ToolStripItem)mnu).Tag = 1200;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("21:00", null, end);
+                ((ToolStripItem)mnu).Tag = 1260;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("22:00", null, end);
+                ((ToolStripItem)mnu).Tag = 1320;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("23:00", null, end);
+                ((ToolStripItem)mnu).Tag = 1380;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                mnu = new ToolStripMenuItem("24:00", null, end);
+                ((ToolStripItem)mnu).Tag = 1440;
+                ((ToolStripDropDownItem)curr).DropDownItems.Add(mnu);
+                ((ToolStrip)frmScheduler.cmnu).Items.Add(curr);
+
+                // Same as the start submenu. "24:00" is 24 * 60 = 1440, the end of the day. An
+                // item is checked only when MaxRow in minutes matches an hour exactly.
+                foreach (ToolStripMenuItem item in curr.DropDownItems)
+                {
+                    if (item.GetType() == typeof(ToolStripMenuItem))
+                    {
+                        int itemTags = (int)item.Tag;
+                        if (itemTags == _appGrid.MaxRow.ToMinutes)
+                        {
+                            _mnuTimeEndChecked = item;
+                            item.Checked = true;
+                        }
+                    }
+                }
+
+                // Runs last, after the context menu is built. The insert menus are separate menus
+                // and do not depend on the items above.
+                IniInsertMenu();
+                IniInsertMenuPreblock();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Fallback filling of the insert-preblock menu from every preblock model, in table order.
+        /// </summary>
+        private void IniInsertMenuPreblockOld()
+        {
+            OpusMenuItem m = frmScheduler.mnuInsertPreBlock;
+
+            // Walks backwards so removals do not skip items. The "OpusEditPreblock" item stays
+            // only while the PreblockModel table is empty.
+            for (int i = m.MenuItems.Count - 1; i >= 0; i--)
+            {
+                OpusMenuItem c = ((OpusMenuItem)m.MenuItems[i]);
+                if (c.Tag != null)
+                {
+                    if (c.Tag.ToString() == "OpusEditPreblock")
+                    {
+                        if (this.objUI.dsPreblockModel.Tables["PreblockModel"].Rows.Count != 0)
+                            m.MenuItems.Remove(m.MenuItems[i]);
+                    }
+                    else
+                        m.MenuItems.Remove(m.MenuItems[i]);
+                }
+                else
+                    m.MenuItems.Remove(m.MenuItems[i]);
+            }
+            EventHandler ev = new EventHandler(mnuPreBlock_Click);
+            foreach (System.Data.DataRow r in
+                this.objUI.dsPreblockModel.Tables["PreblockModel"].Rows)
+            {
+                OpusMenuItem newItem = new OpusMenuItem(r["Name"].ToString(), false, ev, r["Name"].ToString(), false);
+                if (int.Parse((r["PreblockType"]).ToString()) == 7)
+                    newItem.Enabled = this.hasPermissionToEditPreblock; 
+                newItem.ItemData = (int)r["PreblockModelID"];
+                m.MenuItems.Add(newItem);
+            }
+            // Counts after filling. In the fallback the kept edit item counts too, so the
+            // separator shows even when the table is empty.
+            if (m.MenuItems.Count > 0)
+                frmScheduler.mnuSeparatorPreBlock.Visible = true;
+            else
+                frmScheduler.mnuSeparatorPreBlock.Visible = false;
+        }
+
+        /// <summary>
+        /// Fills the insert-preblock menu. Setting 8005 chooses the list, with the same "no list"
+        /// values and Priority ordering as the booking menu.
+        /// </summary>
+        private void IniInsertMenuPreblock()
+        {
+            OpusGlobal opusGlobal = OpusGlobal.Instance();
+            object preBlockListID = opusGlobal.Setting.GetSetting(8005, (byte)1);
+
+            if (preBlockListID == null || preBlockListID.Equals("-1") || preBlockListID.Equals("0"))
+                IniInsertMenuPreblockOld();
+            else
+            {
+                OpusMenuItem m = frmScheduler.mnuInsertPreBlock;
+                EventHandler ev = new EventHandler(mnuPreBlock_Click);
+                m.MenuItems.Clear();
+                var s = from m2 in this.objUI.dsPreblockModel.Tables["lnkPreblockModelList"].AsEnumerable()
+                        where m2.Field<int>("PreblockModelList_ID").ToString() == preBlockListID.ToString()
+                        orderby m2.Field<decimal>("Priority")
+                        select m2.Field<int>("PreblockModel_ID");
+                foreach (int i in s)
+                {
+                    var d = from m2 in this.objUI.dsPreblockModel.Tables["PreblockModel"].AsEnumerable()
+                            where m2.Field<int>("PreblockModelID") == i
+                            select m2;
+                    foreach (DataRow r in d)
+                    {
+                        OpusMenuItem newItem = new OpusMenuItem(r["Name"].ToString(), false, ev, r["Name"].ToString(), false);
+                        // Preblock models of type 7 are enabled only when the user may edit
+                        // preblocks. Other types are always enabled.
+                        if (int.Parse(r["PreblockType"].ToString()) == 7)   
+                             newItem.Enabled = this.hasPermissionToEditPreblock;
+                        newItem.ItemData = (int)r["PreblockModelID"];
+                        m.MenuItems.Add(newItem);
+                     
+                    }
+                }
+                    // The separator is shown only when the menu has at least one preblock item, so
+                    // an empty menu shows no stray line.
+                    if (m.MenuItems.Count > 0)
+                        frmScheduler.mnuSeparatorPreBlock.Visible = true;
+                    else
+                        frmScheduler.mnuSeparatorPreBlock.Visible = false;
+            }
+        }
+
+        /// <summary>
+        /// A planner change reloads the grid and rebuilds both insert menus, because the models on
+        /// offer can differ per planner.
+        /// </summary>
+        private void EmployeeChanged(object sender, EventArgs e)
+        {
+            try
+            {
+                // Runs first so the grid and menus below read the new planner's data.
+                _objUI.Planner_Changed();
+                PopulateGrid(true, true, false);
+                IniInsertMenu();
+                this.IniInsertMenuPreblock();
+                LoadEmployees();
+                LoadSchemaBatch();
+				SetLastWorkPeriodInfo();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+
+        }
     }
 }

@@ -15,10 +15,7 @@ namespace OPUS.UI.Scheduler
             f.ToolBar_ButtonClick += ToolBar_ButtonClick;
             f.RepeatPreBlock += RepeatPreBlock;
             f.OpenNewBooking += OpenNewBooking;
-            f.Colour_Click += Colour_Click;
             f.ButtonPlanner_Click += ButtonPlanner_Click;
-            f.Planner_Changed += Planner_Changed;
-            f.Form_KeyUp += Form_KeyUp;
             f.ActivatePatient += ActivatePatient;
             f.GridSelectionChanged += GridSelectionChanged;
             f.DoubleClickInGridArea += DoubleClickInGridArea;
@@ -27,35 +24,22 @@ namespace OPUS.UI.Scheduler
             f.EditPreDef += EditPreDef_Click;
             f.PrintAbsentee += PrintAbsentee;
             f.EditPreBlock += EditPreBlock_Click;
-            f.DeletePreBlock += DeletePreblock_Click;
-            f.DeletePreBlockSerie += DeletePreblockSerie_Click;
-            f.SwitchPlanner += SwitchPlanner_Click;
             f.SearchFreeBlock += SearchFreeBlock;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
-            f.MovePatient += MovePatient;
-            f.MoveClinic += MoveClinic;
             f.MoveAllPatient += MoveAllPatient;
             f.MoveAllClinic += MoveAllClinic;
-            f.MoveIncorrect += MoveIncorrect;
-            f.MoveDay += MoveDay;
-            f.MoveWorkingHour += MoveWorkingHour;
-            f.MoveDayWorkingHour += MoveDayWorkingHour;
             f.WaitingList_InitializeRow += gridWaitingList_InitializeRow;
             f.WaitingList_MouseDown += gridWaitingList_MouseDown;
             f.Repeat += Repeat;
             f.RepeatNotWeekend += RepeatNotWeekend;
             f.RepeatWeek += cmdRepeatWeek;
             f.DeleteWeek += cmdDeleteWeek;
-            f.MenuItemPrintScheduler += PrintScheduler;
-            f.SetSchedulerView += SetView;
             f.SendSMSReminder += mnuSendSMSReminder_Click;
             f.SendSMS += mnuSendSMS_Click;
-            OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
             OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
             frmScheduler.Closed += delegate
             {
-                OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
                 OpusGlobal.Instance().ActiveCustomerChanged -= ActorChanged;
                 OpusGlobal.Instance().RefreshSchedulerForms -= opusGlobal_RefreshSchedulerForms;
             };

@@ -112,9 +112,11 @@ namespace OPUS.UI.Scheduler
             SetPermissions(OpusGlobal.Instance());
             LoadEmployees();
             LoadSchemaBatch();
-            // The shown days (from Monday while no planner is chosen) and the planner's resources make the grid's
-            // columns; PopulateGrid lays them out and fills in the working hours, bookings, preblocks and notes.
-            PopulateGrid(true, true, false);
+            // The grid's menu (row height, minutes per row, first and last time, the insert menus), then the planners:
+            // IniPlanners chooses the last planner (or none) and lays out the shown days and the planner's resources as
+            // columns through PopulateGrid, which fills in the working hours, bookings, preblocks and notes.
+            IniMenu();
+            IniPlanners();
         }
 
         /// <summary>The facade, under the name most pieces use.</summary>
@@ -159,10 +161,26 @@ namespace OPUS.UI.Scheduler
             f.DragCompleted += DragCompleted;
             f.DragOutsideCompleted += DragOutsideCompleted;
             f.SendEmailReminder += mnuSendEmailReminder_Click;
+            f.Colour_Click += Colour_Click;
+            f.Planner_Changed += Planner_Changed;
+            f.Form_KeyUp += Form_KeyUp;
+            f.DeletePreBlock += DeletePreblock_Click;
+            f.DeletePreBlockSerie += DeletePreblockSerie_Click;
+            f.SwitchPlanner += SwitchPlanner_Click;
+            f.MovePatient += MovePatient;
+            f.MoveClinic += MoveClinic;
+            f.MoveIncorrect += MoveIncorrect;
+            f.MoveDay += MoveDay;
+            f.MoveWorkingHour += MoveWorkingHour;
+            f.MoveDayWorkingHour += MoveDayWorkingHour;
+            f.MenuItemPrintScheduler += PrintScheduler;
+            f.SetSchedulerView += SetView;
             _objUI.FindBooking += FindBooking;
+            OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             frmScheduler.Closed += delegate
             {
                 _objUI.FindBooking -= FindBooking;
+                OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
             };
         }
 

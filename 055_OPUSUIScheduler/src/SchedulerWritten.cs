@@ -209,4 +209,27 @@ namespace OPUS.UI.Scheduler
         BOOKING_CODE_HMO2 = 3,
         BOOKING_CODE_CARIOUS = 4
     }
+    // Whom a preblock holds back (the Preblock row's ValidFor, read by UIScheduler.CheckPreblock): 1 only resources (CreatePreblock
+    // puts a ValidFor 1 model on resources only), 2 the personal book (the book's load shows those in the Personal column);
+    // the preblock for all resources is the third value the booking categories' ValidFor takes: 3.
+    public enum ePreblockValidFor : short
+    {
+        OnlyResources = 1,
+        AllResources = 3
+    }
+
+    // The settings group SchedulerUI.NewPreblock reads the preblock division from: the planner's group (070 seeds it as 3000).
+    public enum eFeatures
+    {
+        DayCard = (int)OPUS.Main.SettingGroup.Scheduler
+    }
+
+    // The employee's preblock division settings that NewPreblock reads: 070 seeds them in group 3000 as 44 ("If pre block
+    // standard minutes are being used.") and 45 ("Minutes for a standard preblock"), 022's WebBookingUsePreBlockDefaultLength
+    // and WebBookingPreBlockDefaultLength.
+    public enum Settings : byte
+    {
+        PreblockAutoDivision = (byte)OPUS.Main.PlannerSettings.WebBookingUsePreBlockDefaultLength,
+        DurationSplitPreblock = (byte)OPUS.Main.PlannerSettings.WebBookingPreBlockDefaultLength
+    }
 }

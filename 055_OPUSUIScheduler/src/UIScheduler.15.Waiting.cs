@@ -1,14 +1,14 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.15.cs; each member with its first error:
 //   internal object OpenListWaitingList(Form parentForm, eWatchList typeOfList, eWaitingListMo  --  CS0117: 'eWaitingListMode' does not contain a definition for 'Dialog'
-//   public bool PrintAppointmentsByPatientID(int actorID)  --  CS0234: The type or namespace name 'rptAppointments' does not exist in the namespace 'OPUS.UI.Scheduler.Reports'
-//   public bool printRecallReminder(DataSet ds)  --  CS0234: The type or namespace name 'rptRecallCard' does not exist in the namespace 'OPUS.UI.Scheduler.Reports'
-//   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found
-//   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found
-//   public void OpenPreblock(Form parentForm)  --  CS0246: The type or namespace name 'frmPreblock' could not be found
-//   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found
-//   public void OpenPlannerDialog()  --  CS0246: The type or namespace name 'frmPlanner' could not be found
-//   public void OpenTreatment(Treatment treatment)  --  CS0246: The type or namespace name 'TreatmentUI' could not be found
+//   public bool PrintAppointmentsByPatientID(int actorID)  --  CS0234: The type or namespace name 'rptAppointments' does not exist in the namespace 'OPUS.UI.Scheduler.Reports' (are you missing an assembly reference?)
+//   public bool printRecallReminder(DataSet ds)  --  CS0117: 'MinorApplicationType' does not contain a definition for 'Public'
+//   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found (are you missing a using directive or an assembly reference?)
+//   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found (are you missing a using directive or an assembly reference?)
+//   public void OpenPreblock(Form parentForm)  --  CS0246: The type or namespace name 'frmPreblock' could not be found (are you missing a using directive or an assembly reference?)
+//   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found (are you missing a using directive or an assembly reference?)
+//   public void OpenPlannerDialog()  --  CS0246: The type or namespace name 'frmPlanner' could not be found (are you missing a using directive or an assembly reference?)
+//   public void OpenTreatment(Treatment treatment)  --  CS0246: The type or namespace name 'TreatmentUI' could not be found (are you missing a using directive or an assembly reference?)
 using System;
 using System.Collections;
 using System.Collections.Generic;

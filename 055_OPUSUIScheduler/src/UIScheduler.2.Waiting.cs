@@ -1,6 +1,6 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.2.cs; each member with its first error:
-//   private async Task<TimeSlots> BookRecallAsync(Form parentForm, DateTime searchFromDate, Da  --  CS1061: 'PlannerDS' does not contain a definition for 'Employee' and no accessible extension method 'Employee' accepting a first argument of type 'PlannerDS' could be found
+//   private async Task<TimeSlots> BookRecallAsync(Form parentForm, DateTime searchFromDate, Da  --  CS0103: The name 'TaskEx' does not exist in the current context
 using System;
 using System.Collections;
 using System.Collections.Generic;

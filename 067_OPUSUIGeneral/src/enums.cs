@@ -221,7 +221,9 @@ namespace OPUS.UI.General
 		// 055's frmPrintRecallCard prints the recall cards (rptRecallCard) with it: the RecallCard profile.
 		ReminderCard = RecallCard,
 		// 055's frmBooking prints the booking's appointment card (rptMiniAppmtCard, as frmScheduler does) with it.
-		Print = AppmtCard
+		Print = AppmtCard,
+		// 055's SchedulerUI prints the day, the view and the patients from-to as plain reports with it: the Standard profile.
+		PrintAll = Standard
 	}
 
 	/// <summary>

@@ -120,7 +120,11 @@ namespace OPUS.Main
         // item, a hidden caries entry); the first commit gives them no value: new bits, outside General.
         TAND07 = 0x400000,
         OpusClinic = 0x800000,
-        Drabevik = 0x1000000
+        Drabevik = 0x1000000,
+        // The editions in which 055's SchedulerUI.NewPreblock divides a type-7 preblock into standard-length parts; the first
+        // commit gives them no value: new bits, no country maps to them.
+        Scandinavia = 0x2000000,
+        Customized = 0x4000000
     }
 
     /// <summary>
@@ -463,6 +467,9 @@ namespace OPUS.Main
         // 055's frmPrintRecallCard lets address-protected patients into the recall card list with this right of the
         // scheduler's second page: the All right (070's update 42: print one's own or all recall cards).
         ViewAll = All,
+        // 055's SchedulerUI.Form_KeyUp (Shift+F3) shows the bookings' amounts with this right; no right of that name stands
+        // anywhere and no bit is free: the money colouring, which this version's form hides, asks for full control.
+        Money = FullControl,
         // The rights 007's payment screen (InngGiro2) asks for under other names: the Norwegian Lese/Endre/Administrere
         // are Read/Modify/Admin; ReadAccess, Owner, GrantedAll, RootAccess and ListAndPreview are Read, Own, All,
         // FullControl and View; SpecialAccess is the single right of an execute-type entity, Yes (as Execute).

@@ -69,6 +69,9 @@ namespace OPUS.Main
         // 007's frmJrLinje (a VB file) reads the same scope under Global_, VB's name for its keyword Global.
         Global_ = Global,
         // 007's frmJrLinje saves material rows with setting 216 read under this name, as frmMaterials reads it (FieldDisplayControl).
-        RdbString = FieldDisplayControl
+        RdbString = FieldDisplayControl,
+        // 055's SchedulerUI.NewPreblock reads the standard preblock length settings (3000/44, 45) at the employee's scope:
+        // 070 seeds them with setting type 11.
+        UserSetting = Employee
     }
 }

@@ -346,7 +346,12 @@ namespace OPUS.Main
         InheritEmpBooking = Callcenterfunction,
         // 055's UIScheduler.DeleteBooking: deleting another employee's booking goes without a warning. No seed row or
         // SQL of the first commit names it: new, the next unused number.
-        DELETE_BOOKING_CROSS_EMPLOYEES = 62
+        DELETE_BOOKING_CROSS_EMPLOYEES = 62,
+        // 055's UIScheduler.GetBusinessIDForPreblock: the clinic of the working hours, the setting frmBooking reads as
+        // PlannerSettUseBusiness.
+        PrefUseBusinessOnWorkingHours = PlannerSettUseBusiness,
+        // 055's SchedulerUI.HideControls: the week button of the working-hours view follows 070's setting 31 ("Show week button").
+        UseClassicWorkHoursView = ShowWeekButton
     }
 
     // The setting groups by name (the GroupCode of 070's Setting rows), as 055's frmToday asks for its group.

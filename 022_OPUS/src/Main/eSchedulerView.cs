@@ -33,6 +33,8 @@ namespace OPUS.Main
         // sets: new.
         Group = 7,
         // 055's SchedulerUI: the scheduled staff time (a selection opens a new working period), the working-hours view.
-        ResourceWeekView = WorkingHours
+        ResourceWeekView = WorkingHours,
+        // 055's SchedulerUI creates preblocks in work-schedule mode in the working-hours view under this name.
+        WorkSchedule = WorkingHours
     }
 }

@@ -22,6 +22,8 @@ namespace OPUS.Main
         // 055's SchedulerUI: the book's shown work periods (loaded as Active) are the planned ones its menu may move,
         // and the existing working hours a moved one is checked against.
         Planned = Active,
-        ExistingWorkingHour = Active
+        ExistingWorkingHour = Active,
+        // 055's SchedulerUI.SetView reloads the work periods in force for the schedule views under this name.
+        Schedule = Active
     }
 }

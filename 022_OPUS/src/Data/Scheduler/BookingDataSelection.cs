@@ -28,6 +28,8 @@ namespace OPUS.Data.Scheduler
         // 055's UIScheduler.DeleteBooking names these in the same version's form: the patient, and the treatments' records
         // (the fetcher's Treatment selection brings lnkBookingTreatment with its Record rows).
         CUSTOMER = Patient,
-        JOURNAL = Treatment
+        JOURNAL = Treatment,
+        // 055's SchedulerUI.printFromTo fetches the bookings to print with their patients under this name.
+        CustomerProperties = Patient
     }
 }

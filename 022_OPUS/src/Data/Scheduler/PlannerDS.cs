@@ -57,8 +57,9 @@ namespace OPUS.Data.Scheduler
                 Columns.Add("PlannerName", typeof(string));
                 Columns.Add("TimePeriod", typeof(byte));
                 Columns.Add("RowHeight", typeof(byte));
-                Columns.Add("StartTime", typeof(DateTime));
-                Columns.Add("EndTime", typeof(DateTime));
+                // Minutes after midnight, as 070 stores them (@StartTime int; the planner settings seed 420/1020).
+                Columns.Add("StartTime", typeof(int));
+                Columns.Add("EndTime", typeof(int));
                 Columns.Add("ShowEmpHours", typeof(bool));
                 Columns.Add("ShowWhenEmpWorks", typeof(bool));
                 Columns.Add("ShowEmployeeResource", typeof(byte));
@@ -168,15 +169,15 @@ namespace OPUS.Data.Scheduler
                 set { this["RowHeight"] = value; }
             }
 
-            public DateTime StartTime
+            public int StartTime
             {
-                get { return (DateTime)this["StartTime"]; }
+                get { return (int)this["StartTime"]; }
                 set { this["StartTime"] = value; }
             }
 
-            public DateTime EndTime
+            public int EndTime
             {
-                get { return (DateTime)this["EndTime"]; }
+                get { return (int)this["EndTime"]; }
                 set { this["EndTime"] = value; }
             }
 

@@ -1,0 +1,62 @@
+using System;
+using System.Drawing;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using OPUS.UI.Scheduler;
+using Xunit;
+
+namespace UIScheduler.Tests
+{
+    public class GridDragTests
+    {
+        const BindingFlags Any = BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public;
+
+        static int Get(object o, string name)
+        {
+            return (int)o.GetType().GetProperty(name, Any).GetValue(o);
+        }
+
+        // A booking dragged in the grid (OnDragOver) goes to the column and five-minute row under the pointer, and its
+        // periods go along with their gaps.
+        [Fact]
+        public void ADraggedBookingMovesToTheCellUnderThePointerWithItsPeriods()
+        {
+            DateTime day = new DateTime(2026, 3, 4);
+            OpusAppGrid grid = new OpusAppGrid();
+            grid.Size = new Size(600, 400);
+            Resource chair = new Resource(7, "Chair", "Chair 1", "", "");
+            Resources resources = new Resources();
+            resources.Add("7", chair);
+            Dates dates = new Dates();
+            dates.Add(new DateToDisplay(day));
+            dates.Add(new DateToDisplay(day.AddDays(1)));
+            grid.Resources = resources;
+            grid.Dates = dates;
+
+            Booking booking = new Booking(null, null, 0, 5, 1, 9, 0, 30, "", "", "", "", Color.White, true, "");
+            booking.Date = day.AddHours(9);
+            booking.Resource = chair;
+            booking.Periods.Add(new Period(1, booking, 9, 0, 20, ePosition.pos1, "", Color.White, ePride.Dentist));
+            booking.Periods.Add(new Period(2, booking, 9, 20, 10, ePosition.pos1, "", Color.White, ePride.Helper));
+            grid.Bookings.Add(booking, false);
+            grid.SwitchTimeSlotView();
+            typeof(OpusAppGrid).GetField("_dragType", Any).SetValue(grid, DragType.dtBooking);
+
+            Rectangle area = (Rectangle)typeof(OpusAppGrid).GetField("_rectColumnArea", Any).GetValue(grid);
+            Rectangle column = (Rectangle)grid.Columns[1].GetType().GetProperty("Rect", Any).GetValue(grid.Columns[1]);
+            Point target = new Point(column.X + 5, area.Y + area.Height / 2);
+            Cell cell = (Cell)typeof(OpusAppGrid).GetMethod("GetCellFromCordinats", Any).Invoke(grid, new object[] { target.X, target.Y, false });
+            Point screen = grid.PointToScreen(target);
+            var drag = new DragEventArgs(new DataObject(booking), 0, screen.X, screen.Y, DragDropEffects.Move, DragDropEffects.None);
+            typeof(OpusAppGrid).GetMethod("OnDragOver", Any).Invoke(grid, new object[] { drag });
+
+            Assert.Equal(DragDropEffects.Move, drag.Effect);
+            Assert.Equal(1, Get(booking, "Col"));
+            Assert.Equal(cell.FiveMinRow * 5, Get(booking, "RowStart"));
+            Assert.Equal(30, booking.Duration);
+            Assert.Equal(new[] { cell.FiveMinRow * 5, cell.FiveMinRow * 5 + 20 }, booking.Periods.Cast<Period>().Select(p => Get(p, "RowStart")));
+            Assert.Equal(new[] { 20, 10 }, booking.Periods.Cast<Period>().Select(p => p.Duration));
+        }
+    }
+}
