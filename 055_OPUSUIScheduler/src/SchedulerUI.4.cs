@@ -273,5 +273,177 @@ namespace OPUS.UI.Scheduler
 				PopulateGrid(true, true, false);
 			}
 		}
+
+		private void NewWorkPeriod(bool acceptRecall)
+		{
+			if (_appGrid.SelStartCell.Initialized)
+			{
+				Cursor.Current = Cursors.WaitCursor;
+				int colStart = _appGrid.SelStartCell.Col;
+				int colEnd = _appGrid.SelEndCell.Col;
+				int rowStart = _appGrid.SelStartCell.Row;
+				int rowEnd = _appGrid.SelEndCell.Row;
+
+				for (int j = colStart; j <= colEnd; j++)
+				{
+					// The search range starts one row above the selection and ends two rows below
+					// its end row. This lets existing periods that touch or overlap the selection
+					// edges be found and merged.
+					Cell startRowCell = _appGrid.GetCell(j, rowStart - 1);
+					Cell endRowCell = _appGrid.GetCell(j, rowEnd + 2);
+
+					// Only resources of type 1 with a non-zero ID require the employee to be
+					// linked to them. An unlinked resource stops processing of this column and all
+					// later columns.
+					if (OpusGlobal.Instance().SchedulerWebService.GetEmployeeResourceList().Tables["EmployeeResourceList"].Select("Resource_ID = " + startRowCell.Resource.ID.ToString() + " AND Employee_ID = " + OpusGlobal.Instance().ActiveEmployee.ActorID.ToString()).Length == 0 && (startRowCell.Resource.ID != 0 && startRowCell.Resource.ResourceType == 1))
+					{
+						UserMessage.ShowWarning(string.Format(_resNotValidResourceForEmployee, startRowCell.Resource.Name));
+						break;
+					}
+					else
+					{
+						Time startTime = _appGrid.GetCell(j, rowStart).Time;
+						Time endTime = _appGrid.GetCell(j, rowEnd).Time;
+
+						ArrayList workingHours = new ArrayList();
+
+						Cell c2 = _appGrid.GetCell(j, rowStart);
+
+						// Inclusive of the end row, like the preblock duration: end minus start
+						// plus one row width.
+						int durarion = endTime.ToMinutes - startTime.ToMinutes + (5 * (byte)_appGrid.RowTime);
+
+						string _employeeNo = "";
+						string displayedName = "";
+						Color forecolour = System.Drawing.Color.Black;
+						Color colour = this.objUI.defaultColour;
+
+						OpusGlobal.Instance().SetColorOnEmployee(OpusGlobal.Instance().ActiveEmployee.ActorID, ref forecolour, ref colour);
+
+						OPUS.Data.Main.DSControlFiller.EmployeeRow activeEmployee = OpusGlobal.Instance().DSControlFiller.Employee.FindByActorID(OpusGlobal.Instance().ActiveEmployee.ActorID);
+						if (activeEmployee != null)
+						{
+							_employeeNo = activeEmployee.EmployeeNo;
+							displayedName = activeEmployee.DisplayedName;
+						}
+
+						Resource resource = _appGrid.Columns[c2.Col].Resource;
+						int ID = -1;
+						int respEmpID = OpusGlobal.Instance().ActiveEmployee.ActorID;
+						DateTime createDateTime = DateTime.Now;
+						bool recall = acceptRecall;
+						bool locked = false;
+						int creator = 0;
+						int bookingID = 0;
+						eWorkingHourStatus status = eWorkingHourStatus.Pending;
+						int statusBusinessID = 0;
+
+						WorkingHour w = new WorkingHour(resource, ID, respEmpID, createDateTime, recall, locked, creator, bookingID, status, statusBusinessID, new DateTime(c2.Date.Year, c2.Date.Month, c2.Date.Day, startTime.Hours, startTime.Minutes, 0), durarion, System.Drawing.Color.Aquamarine, colour, _employeeNo, displayedName);
+
+						w.Text = "[" + OpusGlobal.Instance().ActiveEmployee.DisplayedEmployeeNo + "]";
+						w.Colour = colour;
+						// Employees flagged WorkPeriodNoBusiness save the main period without a
+						// business. The split-off remainders below always get the active business.
+						if (!OpusGlobal.Instance().ActiveEmployee.WorkPeriodNoBusiness)
+						{
+							w.BusinessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
+						}
+
+						if (w != null)
+						{
+							workingHours.Add(w);
+						}
+
+						TimeSlots s = _appGrid.GetTimeSlotsInSelection(startRowCell, endRowCell);
+						TimeSlots tsToDelete = new TimeSlots();
+
+						if (s.Count != 0)
+						{
+							foreach (TimeSlot t in s)
+							{
+								// Only the active employee's own periods are reshaped. Other
+								// employees' periods in the range are left untouched.
+								if (((WorkingHour)t).RespEmployeeID == OpusGlobal.Instance().ActiveEmployee.ActorID)
+								{
+									// The part of an existing period that starts before the new
+									// one is kept as a separate period, ending where the new
+									// period begins.
+									if (t.StartTime < startTime)
+									{
+										Resource resource2 = _appGrid.Columns[c2.Col].Resource;
+										int ID2 = -2;
+										int respEmpID2 = OpusGlobal.Instance().ActiveEmployee.ActorID;
+										DateTime createDateTime2 = DateTime.Now;
+										bool recall2 = ((WorkingHour)t).AcceptRecall;
+										bool locked2 = ((WorkingHour)t).Locked;
+										int creator2 = 0;
+										int bookingID2 = 0;
+										eWorkingHourStatus status2 = eWorkingHourStatus.Pending;
+										int statusBusinessID2 = 0;
+
+
+										WorkingHour w4 = new WorkingHour(resource2, ID2, respEmpID2, createDateTime2, recall2, locked2, creator2, bookingID2, status2, statusBusinessID2, new DateTime(t.Date.Year, t.Date.Month, t.Date.Day, t.StartHour, t.StartMinute, 0), startTime.ToMinutes - t.StartTime.ToMinutes, System.Drawing.Color.Aquamarine, colour, _employeeNo, displayedName);
+										w4.Text = "[" + OpusGlobal.Instance().ActiveEmployee.DisplayedEmployeeNo + "]";
+										w4.Colour = colour;
+										w4.BusinessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
+
+										if (w4 != null)
+										{
+											workingHours.Add(w4);
+										}
+									}
+									// The part that runs past the new period is kept too. It
+									// starts at start plus duration, and its length is the
+									// existing end minus the end of the selection's last row.
+									if (t.EndTime > endTime)
+									{
+										Resource resource2 = _appGrid.Columns[c2.Col].Resource;
+										int ID2 = -3;
+										int respEmpID2 = OpusGlobal.Instance().ActiveEmployee.ActorID;
+										DateTime createDateTime2 = DateTime.Now;
+										bool recall2 = ((WorkingHour)t).AcceptRecall;
+										bool locked2 = ((WorkingHour)t).Locked;
+										int creator2 = 0;
+										int bookingID2 = 0;
+										eWorkingHourStatus status2 = eWorkingHourStatus.Pending;
+										int statusBusinessID2 = 0;
+
+
+										WorkingHour w3 = new WorkingHour(resource2, ID2, respEmpID2, createDateTime2, recall2, locked2, creator2, bookingID2, status2, statusBusinessID2, new DateTime(t.Date.Year, t.Date.Month, t.Date.Day, startTime.Hours, startTime.Minutes, 0).AddMinutes(durarion), t.EndTime.ToMinutes - (endTime.ToMinutes + (5 * (byte)_appGrid.RowTime)), System.Drawing.Color.Aquamarine, colour, _employeeNo, displayedName);
+										w3.Text = "[" + OpusGlobal.Instance().ActiveEmployee.DisplayedEmployeeNo + "]";
+										w3.Colour = colour;
+										w3.BusinessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
+
+										if (w3 != null)
+										{
+											workingHours.Add(w3);
+										}
+									}
+									// Every own overlapping period is deleted and replaced by the
+									// new period plus any kept leading or trailing parts. The
+									// delete must happen before the save so the pieces do not
+									// overlap.
+									tsToDelete.Add((TimeSlot)t.Clone());
+								}
+							}
+						}
+						if (tsToDelete.Count != 0)
+						{
+							this.objUI.DeleteWorkingHour(this.frmScheduler, tsToDelete, this.objUI.dsWorkPeriod, false);
+						}
+						this.objUI.SaveWorkingHour(this.frmScheduler, workingHours, this.objUI.dsWorkPeriod);
+					}
+				}
+				_appGrid.UnSelectBooking();
+				_appGrid.ResetBlocking();
+
+				PopulateBookings(true, true, false);
+				Cursor.Current = Cursors.Default;
+			}
+			else
+			{
+				UserMessage.ShowInformation(frmScheduler, Properties.Resources.frmScheduler_markWorkingHour);
+			}
+		}
 	}
 }

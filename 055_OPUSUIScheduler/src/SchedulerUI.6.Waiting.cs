@@ -1,7 +1,7 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.6.cs; each member with its first error:
-//   private void GridSelectionChanged(object sender,OpusAppGridEventArgs e)  --  CS0103: The name 'NewWorkPeriod' does not exist in the current context
-//   private void DoubleClickInGridArea(object sender,OpusAppGridEventArgs e)  --  CS0103: The name 'NewWorkPeriod' does not exist in the current context
+//   private void GridSelectionChanged(object sender,OpusAppGridEventArgs e)  --  CS0103: The name 'OpenNewBooking' does not exist in the current context
+//   private void DoubleClickInGridArea(object sender,OpusAppGridEventArgs e)  --  CS0103: The name 'OpenNewBooking' does not exist in the current context
 //   public bool BookSearchFreeBookings(TimeSlot selectedTimeSlot, string PrideString, Guid Boo  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
 //   private bool frmSearch_BookSearchedTime(object sender)  --  CS0019: Operator '*' cannot be applied to operands of type 'eTimeUnit' and 'int'
 //   private bool SearchFreeBlock(object sender, OpusSearchBookingEventArgs e)  --  CS0266: Cannot implicitly convert type 'int' to 'byte'. An explicit conversion exists (are you missing a cast?)

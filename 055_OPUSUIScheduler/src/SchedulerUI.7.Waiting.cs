@@ -1,9 +1,5 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.7.cs; each member with its first error:
-//   private void MoveAllPatient(object sender, EventArgs e)  --  CS0103: The name 'ShowMoveAllOverlay' does not exist in the current context
-//   private void MoveAllClinic(object sender, EventArgs e)  --  CS0103: The name 'ShowMoveAllOverlay' does not exist in the current context
-//   private void Repeat(object sender, EventArgs e)  --  CS0117: 'eRepeatWorkingHours' does not contain a definition for 'RepeatOneWeek'
-//   private void RepeatNotWeekend(object sender, EventArgs e)  --  CS0117: 'eRepeatWorkingHours' does not contain a definition for 'RepeatOneWeekNotWithinWeekend'
 //   private void cmdRepeatWeek(object sender, EventArgs e)  --  CS0117: 'eSchedulerView' does not contain a definition for 'Resource'
 //   private void cmdDeleteWeek(object sender, EventArgs e)  --  CS1739: The best overload for 'DeleteWorkPeriodByOpusWeek' does not have a parameter named 'checkWP'
 //   private void GetWaitingList()  --  CS0117: 'WaitingListDataSelection' does not contain a definition for 'OnlyForProvidingResource'
@@ -36,40 +32,6 @@ namespace OPUS.UI.Scheduler
 {
     public partial class SchedulerUI
     {
-	/// <summary>
-	/// The flags are set before MoveAppmnt so that the drag starts in move-all mode. The overlay is
-	/// shown only after the drag is activated.
-	/// </summary>
-	private void MoveAllPatient(object sender, EventArgs e)
-	{
-		_moveAll = true;
-		_movingPatient = true;
-		MoveAppmnt(isAllDay: false);
-		ShowMoveAllOverlay();
-	}
-
-	private void MoveAllClinic(object sender, EventArgs e)
-	{
-		_moveAll = true;
-		_movingClinic = true;
-		MoveAppmnt(isAllDay: false);
-		ShowMoveAllOverlay();
-	}
-
-	private void Repeat(object sender, EventArgs e)
-	{
-		ArrayList arrayList = new ArrayList();
-		arrayList.Add((WorkingHour)(object)_selectedTimeSlot);
-		_objUI.CopyWorkingHour((Form)frmScheduler, _objUI.dsWorkPeriod, eRepeatWorkingHours.RepeatOneWeek, arrayList);
-	}
-
-	private void RepeatNotWeekend(object sender, EventArgs e)
-	{
-		ArrayList arrayList = new ArrayList();
-		arrayList.Add((WorkingHour)(object)_selectedTimeSlot);
-		_objUI.CopyWorkingHour((Form)frmScheduler, _objUI.dsWorkPeriod, eRepeatWorkingHours.RepeatOneWeekNotWithinWeekend, arrayList);
-	}
-
 	private void cmdRepeatWeek(object sender, EventArgs e)
 	{
 		// In Resource view the method switches to Column view while it collects and copies, and

@@ -439,4 +439,38 @@ public partial class SchedulerUI : BaseUI
 			_appGrid.ActivateDragFromOutside((Booking)_selectedTimeSlot, ((Booking)_selectedTimeSlot).Column, moveAllDay: true);
 		}
 	}
+
+	private void RepeatNotWeekend(object sender, EventArgs e)
+	{
+		ArrayList arrayList = new ArrayList();
+		arrayList.Add((WorkingHour)(object)_selectedTimeSlot);
+		_objUI.CopyWorkingHour((Form)frmScheduler, _objUI.dsWorkPeriod, eRepeatWorkingHours.RepeatOneWeekNotWithinWeekend, arrayList);
+	}
+
+	private void Repeat(object sender, EventArgs e)
+	{
+		ArrayList arrayList = new ArrayList();
+		arrayList.Add((WorkingHour)(object)_selectedTimeSlot);
+		_objUI.CopyWorkingHour((Form)frmScheduler, _objUI.dsWorkPeriod, eRepeatWorkingHours.RepeatOneWeek, arrayList);
+	}
+
+	/// <summary>
+	/// The flags are set before MoveAppmnt so that the drag starts in move-all mode. The overlay is
+	/// shown only after the drag is activated.
+	/// </summary>
+	private void MoveAllPatient(object sender, EventArgs e)
+	{
+		_moveAll = true;
+		_movingPatient = true;
+		MoveAppmnt(isAllDay: false);
+		ShowMoveAllOverlay();
+	}
+
+	private void MoveAllClinic(object sender, EventArgs e)
+	{
+		_moveAll = true;
+		_movingClinic = true;
+		MoveAppmnt(isAllDay: false);
+		ShowMoveAllOverlay();
+	}
 }

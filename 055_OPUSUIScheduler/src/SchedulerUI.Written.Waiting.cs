@@ -26,12 +26,8 @@ namespace OPUS.UI.Scheduler
             f.EditPreBlock += EditPreBlock_Click;
             f.SearchFreeBlock += SearchFreeBlock;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
-            f.MoveAllPatient += MoveAllPatient;
-            f.MoveAllClinic += MoveAllClinic;
             f.WaitingList_InitializeRow += gridWaitingList_InitializeRow;
             f.WaitingList_MouseDown += gridWaitingList_MouseDown;
-            f.Repeat += Repeat;
-            f.RepeatNotWeekend += RepeatNotWeekend;
             f.RepeatWeek += cmdRepeatWeek;
             f.DeleteWeek += cmdDeleteWeek;
             f.SendSMSReminder += mnuSendSMSReminder_Click;

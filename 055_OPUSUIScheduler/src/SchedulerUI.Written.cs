@@ -175,6 +175,10 @@ namespace OPUS.UI.Scheduler
             f.MoveDayWorkingHour += MoveDayWorkingHour;
             f.MenuItemPrintScheduler += PrintScheduler;
             f.SetSchedulerView += SetView;
+            f.MoveAllPatient += MoveAllPatient;
+            f.MoveAllClinic += MoveAllClinic;
+            f.Repeat += Repeat;
+            f.RepeatNotWeekend += RepeatNotWeekend;
             _objUI.FindBooking += FindBooking;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             frmScheduler.Closed += delegate
@@ -262,6 +266,44 @@ namespace OPUS.UI.Scheduler
             }
 
             PopulateBookings(true, true, false);
+        }
+
+        /// <summary>
+        /// Written from its callers (MoveAllPatient, MoveAllClinic) and what HideMoveAllOverlay takes down again: while all
+        /// bookings are moved, a message filter follows the mouse (MoveAllMouseFilter); a column under it where the move-all
+        /// check of DragOver refuses the booking (another resource, or no working hour of its employee) is covered by the
+        /// drop-block overlay, and the cursor shows No there.
+        /// </summary>
+        private void ShowMoveAllOverlay()
+        {
+            if (!_moveAll || !(_selectedTimeSlot is Booking))
+                return;
+            _dropBlockOverlay = new DropBlockOverlay();
+            _moveAllDragFilter = new MoveAllMouseFilter(MoveAllMouseMoved);
+            Application.AddMessageFilter(_moveAllDragFilter);
+        }
+
+        // The column under the mouse (screen point) during a move of all bookings: refused, it is covered; else uncovered.
+        private void MoveAllMouseMoved(Point screenPt)
+        {
+            Booking booking = _selectedTimeSlot as Booking;
+            Column column = GetDragColumn(screenPt);
+            bool refused = booking != null && column != null
+                && ((booking.Resource != null && column.Resource != null && column.Resource.ID != booking.Resource.ID)
+                    || (booking.RespEmployeeID > 0 && !ColumnHasEmployee(column, booking.RespEmployeeID)));
+            if (_moveAllDragFilter != null)
+                _moveAllDragFilter.InvalidDrop = refused;
+            if (_dropBlockOverlay == null)
+                return;
+            if (refused)
+            {
+                Rectangle r = _appGrid.RectangleToScreen(column.Rect);
+                _dropBlockOverlay.Show(r.X, r.Y, r.Width, r.Height);
+            }
+            else
+            {
+                _dropBlockOverlay.Hide();
+            }
         }
     }
 }

@@ -11,6 +11,11 @@ namespace OPUS.Main
     {
         RepeatRestWeek = 1,
         RepeatRestWeekNoWeekend = 2,
-        RepeatWeek = 3
+        RepeatWeek = 3,
+        // 055's work-period menu (SchedulerUI.Repeat/RepeatNotWeekend) and UIScheduler.CopyWorkingHour name the two rest-of-week
+        // modes so: the one that copies onto Saturday and Sunday too (weekdays: all days of the week), and the one without.
+        RepeatOneWeek = RepeatRestWeek,
+        weekdays = RepeatRestWeek,
+        RepeatOneWeekNotWithinWeekend = RepeatRestWeekNoWeekend
     }
 }

@@ -24,6 +24,8 @@ namespace OPUS.Main
         Planned = Active,
         ExistingWorkingHour = Active,
         // 055's SchedulerUI.SetView reloads the work periods in force for the schedule views under this name.
-        Schedule = Active
+        Schedule = Active,
+        // 055's SchedulerUI.NewWorkPeriod makes the new work periods under this name; SaveWorkingHour saves them as Valid.
+        Pending = Active
     }
 }
