@@ -4,7 +4,6 @@
 //   private void CreateOrDeleteThankYouForVisitingSms(object sender, EventArgs e) {  --  CS0103: The name 'CreateThankYouForVisitingSms' does not exist in the current context
 //   private void CreateThankYouForVisitingSms() {  --  CS0117: 'SMS_State' does not contain a definition for 'Untestet'
 //   private void CreateBookingConfirmationSms() {  --  CS0117: 'SMS_State' does not contain a definition for 'Untestet'
-//   private void EditPreBlock_Click(object sender, System.EventArgs e) {  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPreblock' and no accessible extension method 'OpenPreblock' accepting a first argument of type 'UIScheduler' could be found
 using System;
 using System.Data;
 using System.Drawing;
@@ -438,12 +437,6 @@ namespace OPUS.UI.Scheduler
 			}
             // This sets the thank-you flag, not a separate confirmation flag.
             book.ThankYouForVisitingSms = true;
-		}
-
-		private void EditPreBlock_Click(object sender, System.EventArgs e) {
-			objUI.OpenPreblock(frmScheduler);
-			objUI.GetPreblockModelDynamic();
-			IniInsertMenuPreblock();
 		}
 
     }

@@ -378,5 +378,11 @@ namespace OPUS.UI.Scheduler {
 				printFromTo();
 			}
 		}
+
+		private void EditPreBlock_Click(object sender, System.EventArgs e) {
+			objUI.OpenPreblock(frmScheduler);
+			objUI.GetPreblockModelDynamic();
+			IniInsertMenuPreblock();
+		}
 	}
 }

@@ -23,7 +23,6 @@ namespace OPUS.UI.Scheduler
             f.SalesOfferSms += SalesOfferSms;
             f.EditPreDef += EditPreDef_Click;
             f.PrintAbsentee += PrintAbsentee;
-            f.EditPreBlock += EditPreBlock_Click;
             f.SearchFreeBlock += SearchFreeBlock;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
             f.WaitingList_InitializeRow += gridWaitingList_InitializeRow;

@@ -175,6 +175,7 @@ namespace OPUS.UI.Scheduler
             f.MoveDayWorkingHour += MoveDayWorkingHour;
             f.MenuItemPrintScheduler += PrintScheduler;
             f.SetSchedulerView += SetView;
+            f.EditPreBlock += EditPreBlock_Click;
             f.MoveAllPatient += MoveAllPatient;
             f.MoveAllClinic += MoveAllClinic;
             f.Repeat += Repeat;

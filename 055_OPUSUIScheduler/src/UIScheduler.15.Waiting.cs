@@ -5,7 +5,6 @@
 //   public bool printRecallReminder(DataSet ds)  --  CS0117: 'MinorApplicationType' does not contain a definition for 'Public'
 //   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found (are you missing a using directive or an assembly reference?)
 //   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found (are you missing a using directive or an assembly reference?)
-//   public void OpenPreblock(Form parentForm)  --  CS0246: The type or namespace name 'frmPreblock' could not be found (are you missing a using directive or an assembly reference?)
 //   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found (are you missing a using directive or an assembly reference?)
 //   public void OpenPlannerDialog()  --  CS0246: The type or namespace name 'frmPlanner' could not be found (are you missing a using directive or an assembly reference?)
 //   public void OpenTreatment(Treatment treatment)  --  CS0246: The type or namespace name 'TreatmentUI' could not be found (are you missing a using directive or an assembly reference?)
@@ -125,14 +124,6 @@ namespace OPUS.UI.Scheduler
         public void OpenBookingModel(Form parentForm)
         {
             new frmBookingModel(this).ShowDialog(parentForm);
-        }
-
-        public void OpenPreblock(Form parentForm)
-        {
-            new frmPreblock().ShowDialog(parentForm);
-
-            //refresh preblock model
-            GetPreblockModelDynamic();
         }
 
         public Form GetChildAllowanceReport()

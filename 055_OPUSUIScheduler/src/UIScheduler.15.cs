@@ -799,6 +799,14 @@ namespace OPUS.UI.Scheduler
             }
             return true;
         }
+
+        public void OpenPreblock(Form parentForm)
+        {
+            new frmPreblock().ShowDialog(parentForm);
+
+            //refresh preblock model
+            GetPreblockModelDynamic();
+        }
     }
 
     #endregion
