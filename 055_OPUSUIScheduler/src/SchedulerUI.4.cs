@@ -126,5 +126,324 @@ namespace OPUS.UI.Scheduler
 				UserMessage.ShowInformation(frmScheduler, Properties.Resources.frmScheduler_markAppointment);
 			}
 		}
+
+		private void SetPlanner()
+		{
+			// The _loadingData flag stays set while the selection changes, and is cleared after
+			// ShowPlanner.
+			_loadingData = true;
+
+			if (frmScheduler.toolStripComboPlanner.Items.Count != 0)
+			{
+				for (int i = 0; i < frmScheduler.toolStripComboPlanner.Items.Count; i++)
+				{
+					// Selects the combo entry that matches the current planner ID.
+					if (((CboItemOpus)frmScheduler.toolStripComboPlanner.Items[i]).ID == _objUI.plannerID)
+					{
+						frmScheduler.toolStripComboPlanner.SelectedIndex = i;
+						break;
+					}
+				}
+				// If no entry matches, the first planner is chosen and its ID is recorded. The
+				// previous ID is kept in _lastPlannerID.
+				if (frmScheduler.toolStripComboPlanner.SelectedIndex == -1)
+				{
+					frmScheduler.toolStripComboPlanner.SelectedIndex = 0;
+					_lastPlannerID = _objUI.plannerID;
+					CboItemOpus cio = (CboItemOpus)frmScheduler.toolStripComboPlanner.Items[0];
+					_objUI.plannerID = cio.ID;
+					_objUI.Planner_Changed();
+				}
+			}
+			ShowPlanner(null, EventArgs.Empty);
+			_loadingData = false;
+		}
+
+		private void NewPreblock(object sender, EventArgs e, DataRow drPreblockModel)
+		{
+			try
+			{
+				if (_appGrid.SelStartCell.Initialized)
+				{
+					if (_appGrid.SelStartCell.Col == _appGrid.SelEndCell.Col)
+					{
+						// Runs at most once: the selection is confined to a single column, so the
+						// loop body executes for that column only.
+						for (int i = _appGrid.SelStartCell.Col; i == _appGrid.SelEndCell.Col; i++)
+						{
+							// The end cell's own row is counted, so one row width (5 * RowTime
+							// minutes) is added. For example, with 10-minute rows, a selection
+							// from 09:00 to 09:50 gives 50 + 10 = 60 minutes.
+							int duration = _appGrid.SelEndCell.Time.ToMinutes - _appGrid.SelStartCell.Time.ToMinutes + (5 * (byte)_appGrid.RowTime);
+
+							OpusSetting settings = new OpusSetting(false);
+							OpusGlobal global = OpusGlobal.Instance();
+							bool isPreblockAutoDivision = bool.Parse(settings.GetSetting((int)eFeatures.DayCard, (byte)Settings.PreblockAutoDivision, global.ActiveEmployee.ActorID, SettingType.UserSetting).ToString());
+							OpusBuild build = global.App.Build;
+
+							// Type 7 preblocks are split into equal parts only when the user
+							// setting is on and the build is Scandinavia or Customized. Every
+							// other case creates one preblock for the whole selection.
+							if (int.Parse((drPreblockModel["PreblockType"].ToString())) == 7 && isPreblockAutoDivision && (build == OpusBuild.Scandinavia || build == OpusBuild.Customized))
+							{
+								int duration2 = duration;
+								duration2 = int.Parse(settings.GetSetting((int)eFeatures.DayCard, (byte)Settings.DurationSplitPreblock, global.ActiveEmployee.ActorID, SettingType.UserSetting).ToString());
+								// Integer division drops any remainder. For example, a 70-minute
+								// selection with a 30-minute split gives two 30-minute preblocks,
+								// and the last 10 minutes are not covered. A selection shorter
+								// than one part still produces one full-length part.
+								int numberOfPreblocks = duration / duration2;
+
+								if (numberOfPreblocks == 0)
+									numberOfPreblocks = 1;
+
+								int toMin = _appGrid.SelStartCell.Minute;
+								int toHour = _appGrid.SelStartCell.Hour;
+
+								for (int j = 0; j < numberOfPreblocks; j++)
+								{
+									if (frmScheduler.SchedulerView == OPUS.Main.eSchedulerView.WorkSchedule)
+									{
+										this.objUI.CreatePreblock(frmScheduler, _appGrid.Columns[_appGrid.SelStartCell.Col].Date, toHour, toMin, duration2, _appGrid.Columns[_appGrid.SelStartCell.Col].Resource, drPreblockModel, true, _appGrid.WorkingHours);
+									}
+									else
+									{
+										this.objUI.CreatePreblock(frmScheduler, _appGrid.Columns[_appGrid.SelStartCell.Col].Date, toHour, toMin, duration2, _appGrid.Columns[_appGrid.SelStartCell.Col].Resource, drPreblockModel, false, _appGrid.WorkingHours);
+									}
+
+									// Moves the start of the next part forward by one part length
+									// and carries into the hour. For example, 09:45 plus 30
+									// minutes gives toMin 15 and toHour 10. Only one carry is
+									// applied per step.
+									if ((toMin + duration2) >= 60)
+									{
+										toMin = (toMin + duration2) - 60;
+										toHour++;
+									}
+									else
+									{
+										toMin = toMin + duration2;
+									}
+								}
+								// Skips the single whole-selection preblock below, because the
+								// split parts already cover the selection.
+								continue;
+							}
+
+
+							if (frmScheduler.SchedulerView == OPUS.Main.eSchedulerView.WorkSchedule)
+							{
+								this.objUI.CreatePreblock(frmScheduler, _appGrid.Columns[_appGrid.SelStartCell.Col].Date, _appGrid.SelStartCell.Hour, _appGrid.SelStartCell.Minute, duration, _appGrid.Columns[_appGrid.SelStartCell.Col].Resource, drPreblockModel, true, _appGrid.WorkingHours);
+							}
+							else
+							{
+								this.objUI.CreatePreblock(frmScheduler, _appGrid.Columns[_appGrid.SelStartCell.Col].Date, _appGrid.SelStartCell.Hour, _appGrid.SelStartCell.Minute, duration, _appGrid.Columns[_appGrid.SelStartCell.Col].Resource, drPreblockModel, false, _appGrid.WorkingHours);
+							}
+						}
+
+						_appGrid.UnSelectBooking();
+						_appGrid.ResetBlocking();
+
+						PopulateBookings(true, true, false);
+					}
+				}
+				else
+				{
+					UserMessage.ShowInformation(frmScheduler, Properties.Resources.frmScheduler_markAppointment);
+				}
+			}
+			catch (Exception ex)
+			{
+				HandleError(ex);
+			}
+		}
+
+		internal void IniPlanners()
+		{
+			_objUI.GetPlannerDynamic();
+			IniCboPlanner();
+
+			if (frmScheduler.toolStripComboPlanner.Items.Count != 0)
+			{
+				SetPlanner();
+			}
+			else
+			{
+				IniPlannerSettings(frmScheduler, new EventArgs());
+				PopulateGrid(true, true, false);
+			}
+		}
+
+		private void NewWorkPeriod(bool acceptRecall)
+		{
+			if (_appGrid.SelStartCell.Initialized)
+			{
+				Cursor.Current = Cursors.WaitCursor;
+				int colStart = _appGrid.SelStartCell.Col;
+				int colEnd = _appGrid.SelEndCell.Col;
+				int rowStart = _appGrid.SelStartCell.Row;
+				int rowEnd = _appGrid.SelEndCell.Row;
+
+				for (int j = colStart; j <= colEnd; j++)
+				{
+					// The search range starts one row above the selection and ends two rows below
+					// its end row. This lets existing periods that touch or overlap the selection
+					// edges be found and merged.
+					Cell startRowCell = _appGrid.GetCell(j, rowStart - 1);
+					Cell endRowCell = _appGrid.GetCell(j, rowEnd + 2);
+
+					// Only resources of type 1 with a non-zero ID require the employee to be
+					// linked to them. An unlinked resource stops processing of this column and all
+					// later columns.
+					if (OpusGlobal.Instance().SchedulerWebService.GetEmployeeResourceList().Tables["EmployeeResourceList"].Select("Resource_ID = " + startRowCell.Resource.ID.ToString() + " AND Employee_ID = " + OpusGlobal.Instance().ActiveEmployee.ActorID.ToString()).Length == 0 && (startRowCell.Resource.ID != 0 && startRowCell.Resource.ResourceType == 1))
+					{
+						UserMessage.ShowWarning(string.Format(_resNotValidResourceForEmployee, startRowCell.Resource.Name));
+						break;
+					}
+					else
+					{
+						Time startTime = _appGrid.GetCell(j, rowStart).Time;
+						Time endTime = _appGrid.GetCell(j, rowEnd).Time;
+
+						ArrayList workingHours = new ArrayList();
+
+						Cell c2 = _appGrid.GetCell(j, rowStart);
+
+						// Inclusive of the end row, like the preblock duration: end minus start
+						// plus one row width.
+						int durarion = endTime.ToMinutes - startTime.ToMinutes + (5 * (byte)_appGrid.RowTime);
+
+						string _employeeNo = "";
+						string displayedName = "";
+						Color forecolour = System.Drawing.Color.Black;
+						Color colour = this.objUI.defaultColour;
+
+						OpusGlobal.Instance().SetColorOnEmployee(OpusGlobal.Instance().ActiveEmployee.ActorID, ref forecolour, ref colour);
+
+						OPUS.Data.Main.DSControlFiller.EmployeeRow activeEmployee = OpusGlobal.Instance().DSControlFiller.Employee.FindByActorID(OpusGlobal.Instance().ActiveEmployee.ActorID);
+						if (activeEmployee != null)
+						{
+							_employeeNo = activeEmployee.EmployeeNo;
+							displayedName = activeEmployee.DisplayedName;
+						}
+
+						Resource resource = _appGrid.Columns[c2.Col].Resource;
+						int ID = -1;
+						int respEmpID = OpusGlobal.Instance().ActiveEmployee.ActorID;
+						DateTime createDateTime = DateTime.Now;
+						bool recall = acceptRecall;
+						bool locked = false;
+						int creator = 0;
+						int bookingID = 0;
+						eWorkingHourStatus status = eWorkingHourStatus.Pending;
+						int statusBusinessID = 0;
+
+						WorkingHour w = new WorkingHour(resource, ID, respEmpID, createDateTime, recall, locked, creator, bookingID, status, statusBusinessID, new DateTime(c2.Date.Year, c2.Date.Month, c2.Date.Day, startTime.Hours, startTime.Minutes, 0), durarion, System.Drawing.Color.Aquamarine, colour, _employeeNo, displayedName);
+
+						w.Text = "[" + OpusGlobal.Instance().ActiveEmployee.DisplayedEmployeeNo + "]";
+						w.Colour = colour;
+						// Employees flagged WorkPeriodNoBusiness save the main period without a
+						// business. The split-off remainders below always get the active business.
+						if (!OpusGlobal.Instance().ActiveEmployee.WorkPeriodNoBusiness)
+						{
+							w.BusinessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
+						}
+
+						if (w != null)
+						{
+							workingHours.Add(w);
+						}
+
+						TimeSlots s = _appGrid.GetTimeSlotsInSelection(startRowCell, endRowCell);
+						TimeSlots tsToDelete = new TimeSlots();
+
+						if (s.Count != 0)
+						{
+							foreach (TimeSlot t in s)
+							{
+								// Only the active employee's own periods are reshaped. Other
+								// employees' periods in the range are left untouched.
+								if (((WorkingHour)t).RespEmployeeID == OpusGlobal.Instance().ActiveEmployee.ActorID)
+								{
+									// The part of an existing period that starts before the new
+									// one is kept as a separate period, ending where the new
+									// period begins.
+									if (t.StartTime < startTime)
+									{
+										Resource resource2 = _appGrid.Columns[c2.Col].Resource;
+										int ID2 = -2;
+										int respEmpID2 = OpusGlobal.Instance().ActiveEmployee.ActorID;
+										DateTime createDateTime2 = DateTime.Now;
+										bool recall2 = ((WorkingHour)t).AcceptRecall;
+										bool locked2 = ((WorkingHour)t).Locked;
+										int creator2 = 0;
+										int bookingID2 = 0;
+										eWorkingHourStatus status2 = eWorkingHourStatus.Pending;
+										int statusBusinessID2 = 0;
+
+
+										WorkingHour w4 = new WorkingHour(resource2, ID2, respEmpID2, createDateTime2, recall2, locked2, creator2, bookingID2, status2, statusBusinessID2, new DateTime(t.Date.Year, t.Date.Month, t.Date.Day, t.StartHour, t.StartMinute, 0), startTime.ToMinutes - t.StartTime.ToMinutes, System.Drawing.Color.Aquamarine, colour, _employeeNo, displayedName);
+										w4.Text = "[" + OpusGlobal.Instance().ActiveEmployee.DisplayedEmployeeNo + "]";
+										w4.Colour = colour;
+										w4.BusinessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
+
+										if (w4 != null)
+										{
+											workingHours.Add(w4);
+										}
+									}
+									// The part that runs past the new period is kept too. It
+									// starts at start plus duration, and its length is the
+									// existing end minus the end of the selection's last row.
+									if (t.EndTime > endTime)
+									{
+										Resource resource2 = _appGrid.Columns[c2.Col].Resource;
+										int ID2 = -3;
+										int respEmpID2 = OpusGlobal.Instance().ActiveEmployee.ActorID;
+										DateTime createDateTime2 = DateTime.Now;
+										bool recall2 = ((WorkingHour)t).AcceptRecall;
+										bool locked2 = ((WorkingHour)t).Locked;
+										int creator2 = 0;
+										int bookingID2 = 0;
+										eWorkingHourStatus status2 = eWorkingHourStatus.Pending;
+										int statusBusinessID2 = 0;
+
+
+										WorkingHour w3 = new WorkingHour(resource2, ID2, respEmpID2, createDateTime2, recall2, locked2, creator2, bookingID2, status2, statusBusinessID2, new DateTime(t.Date.Year, t.Date.Month, t.Date.Day, startTime.Hours, startTime.Minutes, 0).AddMinutes(durarion), t.EndTime.ToMinutes - (endTime.ToMinutes + (5 * (byte)_appGrid.RowTime)), System.Drawing.Color.Aquamarine, colour, _employeeNo, displayedName);
+										w3.Text = "[" + OpusGlobal.Instance().ActiveEmployee.DisplayedEmployeeNo + "]";
+										w3.Colour = colour;
+										w3.BusinessID = OpusGlobal.Instance().ActiveBusiness.ActorID;
+
+										if (w3 != null)
+										{
+											workingHours.Add(w3);
+										}
+									}
+									// Every own overlapping period is deleted and replaced by the
+									// new period plus any kept leading or trailing parts. The
+									// delete must happen before the save so the pieces do not
+									// overlap.
+									tsToDelete.Add((TimeSlot)t.Clone());
+								}
+							}
+						}
+						if (tsToDelete.Count != 0)
+						{
+							this.objUI.DeleteWorkingHour(this.frmScheduler, tsToDelete, this.objUI.dsWorkPeriod, false);
+						}
+						this.objUI.SaveWorkingHour(this.frmScheduler, workingHours, this.objUI.dsWorkPeriod);
+					}
+				}
+				_appGrid.UnSelectBooking();
+				_appGrid.ResetBlocking();
+
+				PopulateBookings(true, true, false);
+				Cursor.Current = Cursors.Default;
+			}
+			else
+			{
+				UserMessage.ShowInformation(frmScheduler, Properties.Resources.frmScheduler_markWorkingHour);
+			}
+		}
 	}
 }

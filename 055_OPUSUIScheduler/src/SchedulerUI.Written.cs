@@ -112,9 +112,11 @@ namespace OPUS.UI.Scheduler
             SetPermissions(OpusGlobal.Instance());
             LoadEmployees();
             LoadSchemaBatch();
-            // The shown days (from Monday while no planner is chosen) and the planner's resources make the grid's
-            // columns; PopulateGrid lays them out and fills in the working hours, bookings, preblocks and notes.
-            PopulateGrid(true, true, false);
+            // The grid's menu (row height, minutes per row, first and last time, the insert menus), then the planners:
+            // IniPlanners chooses the last planner (or none) and lays out the shown days and the planner's resources as
+            // columns through PopulateGrid, which fills in the working hours, bookings, preblocks and notes.
+            IniMenu();
+            IniPlanners();
         }
 
         /// <summary>The facade, under the name most pieces use.</summary>
@@ -159,10 +161,31 @@ namespace OPUS.UI.Scheduler
             f.DragCompleted += DragCompleted;
             f.DragOutsideCompleted += DragOutsideCompleted;
             f.SendEmailReminder += mnuSendEmailReminder_Click;
+            f.Colour_Click += Colour_Click;
+            f.Planner_Changed += Planner_Changed;
+            f.Form_KeyUp += Form_KeyUp;
+            f.DeletePreBlock += DeletePreblock_Click;
+            f.DeletePreBlockSerie += DeletePreblockSerie_Click;
+            f.SwitchPlanner += SwitchPlanner_Click;
+            f.MovePatient += MovePatient;
+            f.MoveClinic += MoveClinic;
+            f.MoveIncorrect += MoveIncorrect;
+            f.MoveDay += MoveDay;
+            f.MoveWorkingHour += MoveWorkingHour;
+            f.MoveDayWorkingHour += MoveDayWorkingHour;
+            f.MenuItemPrintScheduler += PrintScheduler;
+            f.SetSchedulerView += SetView;
+            f.EditPreBlock += EditPreBlock_Click;
+            f.MoveAllPatient += MoveAllPatient;
+            f.MoveAllClinic += MoveAllClinic;
+            f.Repeat += Repeat;
+            f.RepeatNotWeekend += RepeatNotWeekend;
             _objUI.FindBooking += FindBooking;
+            OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             frmScheduler.Closed += delegate
             {
                 _objUI.FindBooking -= FindBooking;
+                OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
             };
         }
 
@@ -244,6 +267,44 @@ namespace OPUS.UI.Scheduler
             }
 
             PopulateBookings(true, true, false);
+        }
+
+        /// <summary>
+        /// Written from its callers (MoveAllPatient, MoveAllClinic) and what HideMoveAllOverlay takes down again: while all
+        /// bookings are moved, a message filter follows the mouse (MoveAllMouseFilter); a column under it where the move-all
+        /// check of DragOver refuses the booking (another resource, or no working hour of its employee) is covered by the
+        /// drop-block overlay, and the cursor shows No there.
+        /// </summary>
+        private void ShowMoveAllOverlay()
+        {
+            if (!_moveAll || !(_selectedTimeSlot is Booking))
+                return;
+            _dropBlockOverlay = new DropBlockOverlay();
+            _moveAllDragFilter = new MoveAllMouseFilter(MoveAllMouseMoved);
+            Application.AddMessageFilter(_moveAllDragFilter);
+        }
+
+        // The column under the mouse (screen point) during a move of all bookings: refused, it is covered; else uncovered.
+        private void MoveAllMouseMoved(Point screenPt)
+        {
+            Booking booking = _selectedTimeSlot as Booking;
+            Column column = GetDragColumn(screenPt);
+            bool refused = booking != null && column != null
+                && ((booking.Resource != null && column.Resource != null && column.Resource.ID != booking.Resource.ID)
+                    || (booking.RespEmployeeID > 0 && !ColumnHasEmployee(column, booking.RespEmployeeID)));
+            if (_moveAllDragFilter != null)
+                _moveAllDragFilter.InvalidDrop = refused;
+            if (_dropBlockOverlay == null)
+                return;
+            if (refused)
+            {
+                Rectangle r = _appGrid.RectangleToScreen(column.Rect);
+                _dropBlockOverlay.Show(r.X, r.Y, r.Width, r.Height);
+            }
+            else
+            {
+                _dropBlockOverlay.Hide();
+            }
         }
     }
 }

@@ -235,7 +235,9 @@ namespace OPUS.UI.General
 		// 007's frmRptTHD previews its statistics grids with PreviewLocal (the PrintPreview type) and prints the summary grid
 		// with Smart, as a plain report chosen without asking (Standard, as Automatic).
 		PreviewLocal = PrintPreview,
-		Smart = Standard
+		Smart = Standard,
+		// 055's SchedulerUI prints the day, the view and the patients from-to as plain reports with it: the Standard profile.
+		PrintAll = Standard
 	}
 
 	/// <summary>
