@@ -45,6 +45,12 @@ namespace OPUS.UI.General
             return PrintReport(OpusGlobal.Instance().ActiveComputer.ComputerID, r, "", printType);
         }
 
+        // 007's frm_StatusSok and mod_Print (the NAV 08-07.04 pages) print with the report alone: the standard print type (s7-O).
+        public static bool PrintReport(DataDynamics.ActiveReports.ActiveReport r)
+        {
+            return PrintReport(r, PrintType.Standard);
+        }
+
         public static bool PrintReport(int computerID, DataDynamics.ActiveReports.ActiveReport r, PrintType printType)
         {
             return PrintReport(computerID, r, "", printType);

@@ -66,7 +66,9 @@ namespace OPUS.UI.General
 		// new (s7-E): 007's frmJrBehTid designer; likewise General.
 		TextBlankNull = General,
 		// 007's Utestående designer (s7-c); likewise General.
-		NotEditable = General
+		NotEditable = General,
+		// 007's frm_NAV0807 designer (s7-O); likewise General.
+		Plain = General
 	}
 
 	/// <summary>

@@ -775,6 +775,12 @@ namespace OPUS.Main
         Dental = Module_ExtendedStatistics,
         // 018's frmTVR2008List ties its submit buttons and claim-ID menu to TVR2008Message (and shows the
         // FK list only with its write right); no seed or upgrade step registers it: new.
-        TVR2008Message = 1421
+        TVR2008Message = 1421,
+        // 007's frm_StatusAjour (s7-O): its permission provider's entity STATUS_AJOUR (the patient's queue status); no seed
+        // or upgrade step registers it: new. Its buttons ask Lab: the Laboratory entity under another name. frm_StatusSok
+        // shows the protected-address box by PATIENTCUSTOMER: the patient entity (PATIENT) under another name.
+        STATUS_AJOUR = 1431,
+        Lab = Laboratory,
+        PATIENTCUSTOMER = PATIENT
     }
 }

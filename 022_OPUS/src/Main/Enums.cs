@@ -324,7 +324,9 @@ namespace OPUS.Main
         Odontology = 134217728,
         // 062's Sykemelding (CreateSykMeldMsgHead) takes the sender's name from the business's last name in this minor
         // type; stands nowhere: new bit.
-        PN = 268435456
+        PN = 268435456,
+        // 007's frm_StatusSok (s7-O) heads the birth-date column "customer number" in this minor type; stands nowhere: new bit.
+        Denit = 536870912
     }
 
     [Serializable]
@@ -571,7 +573,9 @@ namespace OPUS.Main
         // 007's frmPaymentView ties its settings button to EndreBrukerinstillinger ("change user settings") of the user
         // entity (Bruker): the right to modify, under its Norwegian name (as Endre).
         EndreBrukerinstillinger = Modify,
-        Page1 = Yes
+        Page1 = Yes,
+        // 007's frm_StatusSok (s7-O) shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
+        VIEW_DETAILPROTECTEDADDRESS = View_Protected
     }
 
     [Serializable]

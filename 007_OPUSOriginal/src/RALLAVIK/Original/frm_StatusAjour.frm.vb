@@ -1,10 +1,10 @@
 Imports OPUS.Original
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-Imports RALLAVIK.BusinessLogic.DA
-Imports RALLAVIK.Global
-Imports RALLAVIK.UI.General
+Imports OPUS.BusinessLogic.DA
+Imports OPUS.Global
+Imports OPUS.UI.General
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Public Class frm_StatusAjour
     Inherits System.Windows.Forms.Form
     
@@ -37,7 +37,7 @@ Partial Public Class frm_StatusAjour
         Next
 
         ' *Dato*
-        RallavikDateTimePicker1.Text = VB6.Format(rsMain.Fields("RegDato").Value, "Short Date")
+        OpusDateTimePicker1.Text = VB6.Format(rsMain.Fields("RegDato").Value, "Short Date")
 
         ' Status
         For i = 0 To cboStatus.Items.Count - 1
@@ -137,7 +137,7 @@ Partial Public Class frm_StatusAjour
         Try
             ' Runs before the ActiveCustomer fields are read.
             Call PasVelgRS(GLBPID)
-            With RallavikGlobal.Instance
+            With OpusGlobal.Instance
 
                 txtPasNr.Text = .ActiveCustomer.CustomerNumber
                 txtFdato.Text = .ActiveCustomer.BirthDate
@@ -241,7 +241,7 @@ Partial Public Class frm_StatusAjour
 
         ' The picker text is written as a string, so the recordset field must accept a short date
         ' string in the current culture.
-        rsMain.Fields("RegDato").Value = RallavikDateTimePicker1.Text
+        rsMain.Fields("RegDato").Value = OpusDateTimePicker1.Text
         rsMain.Update()
 
         ' Runs only after Update succeeds. The combos, selection and grids are then rebuilt so
@@ -282,7 +282,7 @@ Feil1:
         Dim sQuery As String
 
         sQuery = "SELECT MappeID From NoPatientActor WHERE ActorID = "
-        Dim actorId As Int32 = RallavikGlobal.Instance.ActiveCustomer.ActorID
+        Dim actorId As Int32 = OpusGlobal.Instance.ActiveCustomer.ActorID
         ds = DatabaseFactory.ExecuteDataSet(sQuery & actorId.ToString())
 
 
@@ -302,7 +302,7 @@ Feil1:
         ' Index 0 is never written, so this form cannot clear a stored folder back to none. The
         ' index is stored as MappeID, matching how it is read.
         If cboMappe.SelectedIndex > 0 Then
-            DatabaseFactory.ExecuteNonQuery("UPDATE NoPatientActor SET MappeID = " & cboMappe.SelectedIndex & " WHERE ActorID = " & RallavikGlobal.Instance.ActiveCustomer.ActorID.ToString())
+            DatabaseFactory.ExecuteNonQuery("UPDATE NoPatientActor SET MappeID = " & cboMappe.SelectedIndex & " WHERE ActorID = " & OpusGlobal.Instance.ActiveCustomer.ActorID.ToString())
         End If
 
 

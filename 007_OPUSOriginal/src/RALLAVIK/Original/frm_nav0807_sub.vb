@@ -1,43 +1,11 @@
 Imports OPUS.Original
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Class frm_NAV0807
-	Inherits RALLAVIK.UI.General.frmBase
+	Inherits OPUS.UI.General.frmBase
 
-	Public WithEvents Field_3_1_1 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_3_1_2 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_2_3_2 As RALLAVIK.UI.General.RallavikCheckBox
-	Public WithEvents Field_2_3_1 As RALLAVIK.UI.General.RallavikCheckBox
-	Public WithEvents Field_2_2 As RALLAVIK.UI.General.RallavikTextBox
-	Public WithEvents Field_2_7 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_2_8_1 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_2_8_2 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_1_5_2 As RALLAVIK.UI.General.RallavikTextBox
-	Public WithEvents Field_1_5_1 As RALLAVIK.UI.General.RallavikTextBox
-	Public WithEvents Field_0_3 As RALLAVIK.UI.General.RallavikCheckBox
-	Public WithEvents Field_0_2 As RALLAVIK.UI.General.RallavikCheckBox
-	Public WithEvents Field_0_1 As RALLAVIK.UI.General.RallavikCheckBox
-	Public WithEvents Field_4_5 As RALLAVIK.UI.General.RallavikCheckBox
-	Public WithEvents Field_4_4_1 As RALLAVIK.UI.General.RallavikTextBox
-	Public WithEvents Field_4_1b_3 As RALLAVIK.UI.General.RallavikTextBox
-	Public WithEvents Field_4_1a_3 As RALLAVIK.UI.General.RallavikTextBox
-	Public WithEvents Field_4_1a_1 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_4_1a_2 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_4_2_1 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_4_2_2 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_4_1b_1 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_4_1b_2 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_4_3_1 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_4_3_2 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_4_4_3 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_4_4_2 As RALLAVIK.UI.General.RallavikDateTimePicker
-	Public WithEvents Field_5 As RALLAVIK.UI.General.RallavikTextBox
-	Public WithEvents Field_6_3 As RALLAVIK.UI.General.RallavikTextBox
-	Public WithEvents Field_6_2 As RALLAVIK.UI.General.RallavikCheckBox
-	Public WithEvents Field_6_6_2 As RALLAVIK.UI.General.RallavikCheckBox
-	Public WithEvents Field_6_6_3 As RALLAVIK.UI.General.RallavikTextBox
 
 #Region "Controls"
 
@@ -63,30 +31,30 @@ Partial Class frm_NAV0807
 		' At least one of the three assessment types must be ticked. Ticking more than one is not
 		' rejected here.
 		If (Me.Field_0_1.Checked = False And Me.Field_0_2.Checked = False And Me.Field_0_3.Checked = False) Then
-			RALLAVIK.UI.General.UserMessage.ShowWarning("Type vurdering må fylles inn.")
+			OPUS.UI.General.UserMessage.ShowWarning("Type vurdering må fylles inn.")
 			Exit Function
 		End If
 
 		' Either hours or percentage is enough. Text that BNum reads as 0 counts as not filled.
 		If BNum(Me.Field_1_5_1.Text) = 0 And BNum(Me.Field_1_5_2.Text) = 0 Then
-			RALLAVIK.UI.General.UserMessage.ShowWarning("Punk 1.5 må fylles ut med timeantall eller stillingsprosent")
+			OPUS.UI.General.UserMessage.ShowWarning("Punk 1.5 må fylles ut med timeantall eller stillingsprosent")
 			Exit Function
 		End If
 
 		If BStr(Me.Field_2_2.Text) = "" Then
-			RALLAVIK.UI.General.UserMessage.ShowWarning("Diagnose under punkt 2.2 er påkrevd med påfølgende valg av kodesystem i 2.3. Én diagnose per linje.")
+			OPUS.UI.General.UserMessage.ShowWarning("Diagnose under punkt 2.2 er påkrevd med påfølgende valg av kodesystem i 2.3. Én diagnose per linje.")
 			Exit Function
 		End If
 
 		If Me.Field_2_3_1.Checked = False And Me.Field_2_3_2.Checked = False Then
-			RALLAVIK.UI.General.UserMessage.ShowWarning("Kodesystem under punkt 2.3 er ikke valgt.")
+			OPUS.UI.General.UserMessage.ShowWarning("Kodesystem under punkt 2.3 er ikke valgt.")
 			Exit Function
 		End If
 
 		' On the date pickers, Checked marks that a date is entered. A tick in 2.7 or either 2.8
 		' date satisfies this.
 		If Me.Field_2_7.Checked = False And Me.Field_2_8_1.Checked = False And Me.Field_2_8_2.Checked = False Then
-			RALLAVIK.UI.General.UserMessage.ShowWarning("Punktene 2.7 eller 2.8 må fylles ut.")
+			OPUS.UI.General.UserMessage.ShowWarning("Punktene 2.7 eller 2.8 må fylles ut.")
 			Exit Function
 		End If
 
@@ -134,7 +102,7 @@ Partial Class frm_NAV0807
 			' Warns only when no part of section 3 or 4 is complete. One complete part is enough
 			' to pass.
 			If check31 = True And check41a = True And check41b = True And check42 = True And check43 = True And check44 = True And check45 = True Then
-				RALLAVIK.UI.General.UserMessage.ShowWarning("Ved bruk av punkt 2.7 skal kun punkt 3 eller 4 fylles ut.")
+				OPUS.UI.General.UserMessage.ShowWarning("Ved bruk av punkt 2.7 skal kun punkt 3 eller 4 fylles ut.")
 				Exit Function
 
 			End If
@@ -142,7 +110,7 @@ Partial Class frm_NAV0807
 			' Unlike the check above, a single date or any positive number in section 4 counts as
 			' filled here, together with either 3.1 date.
 			If (Me.Field_3_1_1.Checked = True Or Me.Field_3_1_2.Checked = True) And (Not Me.Field_4_1a_1.Checked = False Or Not Me.Field_4_1a_2.Checked = False Or BNum(Me.Field_4_1a_3.Text) > 0 Or Not Me.Field_4_1b_1.Checked = False Or Not Me.Field_4_1b_2.Checked = False Or BNum(Me.Field_4_1b_3.Text) > 0 Or Not Me.Field_4_2_1.Checked = False Or Not Me.Field_4_2_2.Checked = False Or Not Me.Field_4_3_1.Checked = False Or Not Me.Field_4_3_2.Checked = False Or (BNum(Me.Field_4_4_1.Text) > 0 Or Me.Field_4_4_2.Checked = True Or Me.Field_4_4_3.Checked = True)) Then
-				RALLAVIK.UI.General.UserMessage.ShowWarning("Både punkt 3 og 4 skal ikke fylles inn sammen med punkt 2.7.")
+				OPUS.UI.General.UserMessage.ShowWarning("Både punkt 3 og 4 skal ikke fylles inn sammen med punkt 2.7.")
 				Exit Function
 
 			End If
@@ -152,7 +120,7 @@ Partial Class frm_NAV0807
 		' Applies with or without 2.7, and only when both 3.1 dates are set.
 		If Me.Field_3_1_1.Checked = True And Me.Field_3_1_2.Checked = True Then
 			If BStr(Me.Field_5.Text) = "" Then
-				RALLAVIK.UI.General.UserMessage.ShowWarning("Ved bruk av punkt 3, kreves tekst i punkt 5.")
+				OPUS.UI.General.UserMessage.ShowWarning("Ved bruk av punkt 3, kreves tekst i punkt 5.")
 				Exit Function
 
 			End If
@@ -161,7 +129,7 @@ Partial Class frm_NAV0807
 		' A tick in 6.2 requires text in Field_6_3.
 		If Me.Field_6_2.Checked = True Then
 			If BStr(Me.Field_6_3.Text) = "" Then
-				RALLAVIK.UI.General.UserMessage.ShowWarning("Ved kryss i 6.2 kreves tekst i feltet 6.2.")
+				OPUS.UI.General.UserMessage.ShowWarning("Ved kryss i 6.2 kreves tekst i feltet 6.2.")
 				Exit Function
 			End If
 		End If
@@ -169,7 +137,7 @@ Partial Class frm_NAV0807
 		' Hvis Nei 6.4 del 2 = kreves årsak tekst
 		If Me.Field_6_6_2.Checked = True Then
 			If BStr(Me.Field_6_6_3.Text) = "" Then
-				RALLAVIK.UI.General.UserMessage.ShowWarning("Ved Nei i 6.4 del 2 kreves tekst i årsak.")
+				OPUS.UI.General.UserMessage.ShowWarning("Ved Nei i 6.4 del 2 kreves tekst i årsak.")
 				Exit Function
 			End If
 		End If
