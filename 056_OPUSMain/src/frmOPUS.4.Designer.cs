@@ -169,6 +169,7 @@ namespace OPUS.Main
             this._cmdALVENIAStatus.Text = "Status";
             this._cmdALVENIAStatus.UseVisualStyleBackColor = false;
             this._cmdALVENIAStatus.Visible = false;
+            this._cmdALVENIAStatus.Click += new System.EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
             // 
             // _cmdALVENIASearch
             // 
@@ -188,6 +189,7 @@ namespace OPUS.Main
             this._cmdALVENIASearch.Text = "Search";
             this._cmdALVENIASearch.UseVisualStyleBackColor = false;
             this._cmdALVENIASearch.Visible = false;
+            this._cmdALVENIASearch.Click += new System.EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
             // 
             // _cmdSFMNotifications
             // 

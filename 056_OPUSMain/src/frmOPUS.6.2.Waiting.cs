@@ -413,13 +413,6 @@ namespace OPUS.Main
                 return Guid.Empty;
         }
 
-        // waits for: The type or namespace name 'frm_StatusSok' does not exist in the namespace 'OPUS.Original'
-        private void mnuAlveniaStatusSearchToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            Original.frm_StatusSok frm = new Original.frm_StatusSok();
-            frm.Show(this);
-        }
-
         // waits for: 'Service' does not contain a definition for 'GetHELFOLinkSettings' and no accessible extension method 'GetHELFOLinkSettings' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Link settings form
@@ -774,12 +767,6 @@ namespace OPUS.Main
         private void mnuViewEPrescriptionHistory_Click(object sender, EventArgs e)
         {
             OpenEPrescriptionHistory();
-        }
-
-        // waits for: The name 'OpenAlveniaPatientStatus' does not exist in the current context
-        private void mnuAlveniaPatientStatusToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            OpenAlveniaPatientStatus();
         }
 
     }

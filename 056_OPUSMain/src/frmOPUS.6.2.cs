@@ -361,5 +361,16 @@ namespace OPUS.Main
         {
             OpenPreDefDentalContract(sender, e);
         }
+
+        private void mnuAlveniaPatientStatusToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            OpenAlveniaPatientStatus();
+        }
+
+        private void mnuAlveniaStatusSearchToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            Original.frm_StatusSok frm = new Original.frm_StatusSok();
+            frm.Show(this);
+        }
     }
 }

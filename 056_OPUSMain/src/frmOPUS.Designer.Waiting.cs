@@ -327,10 +327,6 @@ namespace OPUS.Main
             this._cmdPayment.Click += new System.EventHandler(this._cmdPayment_Click);
             // line 158
             this._cmdCard.Click += new System.EventHandler(this._cmdCard_Click);
-            // line 178
-            this._cmdALVENIAStatus.Click += new System.EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
-            // line 198
-            this._cmdALVENIASearch.Click += new System.EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
             // line 382
             this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // line 406

@@ -773,34 +773,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frm_StatusAjour' could not be found
-        /// <summary>
-        /// Opens the ALVENIA Patient status.
-        /// </summary>
-        private void OpenAlveniaPatientStatus()
-        {
-            try
-            {
-                // A patient must already be active. Unlike the doctor certificate, no search is
-                // offered; the user only gets a warning.
-                if (OpusGlobal.Instance().ActiveCustomer.ActorID > 0 && OpusGlobal.Instance().ActiveCustomer.ActorType == ActorType.Patient)
-                {
-
-                    frm_StatusAjour frm = new frm_StatusAjour();
-                    this.OpenForm(frm, true, false);
-                }
-                else
-                {
-                    UserMessage.ShowWarning(Resources.frmStatusSok_NoPatient_msg);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase' and no accessible extension method 'DeleteDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
         /// <summary>
         /// Handles the Click-event for the <c>mnuDeleteDatabase</c> control.

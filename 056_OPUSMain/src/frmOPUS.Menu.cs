@@ -669,6 +669,33 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Opens the ALVENIA Patient status.
+        /// </summary>
+        private void OpenAlveniaPatientStatus()
+        {
+            try
+            {
+                // A patient must already be active. Unlike the doctor certificate, no search is
+                // offered; the user only gets a warning.
+                if (OpusGlobal.Instance().ActiveCustomer.ActorID > 0 && OpusGlobal.Instance().ActiveCustomer.ActorType == ActorType.Patient)
+                {
+
+                    frm_StatusAjour frm = new frm_StatusAjour();
+                    this.OpenForm(frm, true, false);
+                }
+                else
+                {
+                    UserMessage.ShowWarning(Resources.frmStatusSok_NoPatient_msg);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+
+        }
     }
     #endregion frmOPUS
 }
