@@ -69,7 +69,9 @@ namespace OPUS.UI.General
 		NotEditable = General,
 		// new (s7-b): 007's HenvNy and frmEpicrisis designers; likewise General. String_Renamed (frmExaminationRpt's
 		// designer) is String under its VB upgrade name.
-		que01 = General, Tekst = General, String_Renamed = String
+		que01 = General, Tekst = General, String_Renamed = String,
+		// 007's frm_NAV0807 designer (s7-O); likewise General.
+		Plain = General
 	}
 
 	/// <summary>

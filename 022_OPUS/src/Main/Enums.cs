@@ -332,7 +332,10 @@ namespace OPUS.Main
         // 007's HenvNy places a recipient button otherwise in the Helse Øst type, frmEpicrisis names the referring dentist
         // as a doctor in the dental-education type (s7-b); they stand nowhere: new bits.
         Helse_Øst = 536870912,
-        DentEdu = 1073741824
+        DentEdu = 1073741824,
+        // 007's frm_StatusSok (s7-O) heads the birth-date column "customer number" in this minor type; stands nowhere: new
+        // bit, the last one free (the sign bit).
+        Denit = int.MinValue
     }
 
     [Serializable]
@@ -582,7 +585,9 @@ namespace OPUS.Main
         EndreBrukerinstillinger = Modify,
         // 007's frmRptTHD asks Page1 of Statistics and PasswordConfiguration (its child-2011 and lag-by-clinic tabs): a page's
         // single right, Yes (every bit of the short is taken).
-        Page1 = Yes
+        Page1 = Yes,
+        // 007's frm_StatusSok (s7-O) shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
+        VIEW_DETAILPROTECTEDADDRESS = View_Protected
     }
 
     [Serializable]
