@@ -3,13 +3,6 @@
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
-    Function OpenAnnouncementSearch() As Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenAnnouncementSearch
-        On Error GoTo ErrorHandler
-        Return New frmAnnouncementSearch
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Function
     ''' <summary>
     ''' With abonnemang True, the form is used only to debit. The entry with item data 7 is
     ''' selected, the debit handler runs, and Nothing is returned. Otherwise the form is returned
@@ -282,26 +275,8 @@ ErrorHandler:
         End Try
     End Function
 
-    ''' <summary>
-    ''' The form factories in this file share one pattern: a construction error is shown through
-    ''' VisErr and the caller gets Nothing. Every caller must therefore handle a Nothing form.
-    ''' </summary>
-    Public Function GetPrintInvoicesList() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetPrintInvoicesList
-        Try
-            Return New frmUtskriftFakturor
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
 
-    Sub OpenQueryAdminDB() Implements BusinessLogic.Interfaces.IClassicService.OpenQueryAdminDB
-        Audit.QueryAuditDB()
-    End Sub
 
-    Sub OpenAuditAdminDB() Implements BusinessLogic.Interfaces.IClassicService.OpenAuditAdminDB
-        Audit.AdminAuditDB()
-    End Sub
 
     Sub OpenSERequest(ByVal frmParent As System.Windows.Forms.Form, Optional ByRef dontShowSave As Boolean = False, Optional ByRef lngRequestID As Integer = 0, Optional ByRef strJournalID As String = "") Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenSERequest
         On Error GoTo ErrorHandler

@@ -306,4 +306,31 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+    ' s7-h: the registry search frmAnnouncementSearch, the invoice list frmUtskriftFakturor and the audit dialogs (clsAudit's
+    ' QueryAuditDB/AdminAuditDB over frmQueryAuditDB/frmAdminAuditDB) build now.
+    Function OpenAnnouncementSearch() As Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenAnnouncementSearch
+        On Error GoTo ErrorHandler
+        Return New frmAnnouncementSearch
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+    End Function
+    ''' <summary>
+    ''' The form factories in this file share one pattern: a construction error is shown through
+    ''' VisErr and the caller gets Nothing. Every caller must therefore handle a Nothing form.
+    ''' </summary>
+    Public Function GetPrintInvoicesList() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetPrintInvoicesList
+        Try
+            Return New frmUtskriftFakturor
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+    Sub OpenQueryAdminDB() Implements BusinessLogic.Interfaces.IClassicService.OpenQueryAdminDB
+        Audit.QueryAuditDB()
+    End Sub
+    Sub OpenAuditAdminDB() Implements BusinessLogic.Interfaces.IClassicService.OpenAuditAdminDB
+        Audit.AdminAuditDB()
+    End Sub
 End Class

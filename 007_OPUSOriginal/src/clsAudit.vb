@@ -573,6 +573,39 @@ ErrorHandler:
 
     End Function
 
+    Private WithEvents _frmQuery As frmQueryAuditDB
+
+    ''' <summary>
+    ''' These fields hold the dialogs only while they are shown, and they are cleared afterwards.
+    ''' </summary>
+    Private WithEvents _frmAdmin As frmAdminAuditDB
+
+    Friend Function AdminAuditDB() As Integer
+
+        On Error GoTo ErrorHandler
+        _frmAdmin = New frmAdminAuditDB
+        ' Only an OK from the admin dialog re-runs Init with the current main connection, so State
+        ' reflects any changes made there. Cancel leaves the current session untouched.
+        If _frmAdmin.ShowDialog() = DialogResult.OK Then
+            Init(CnnOpusDB)
+        End If
+        _frmAdmin = Nothing
+ErrorHandler:
+    End Function
+
+    ''' <summary>
+    ''' Always returns 0. Errors raised by the dialog are swallowed at the label below.
+    ''' </summary>
+    Friend Function QueryAuditDB() As Integer
+
+        On Error GoTo ErrorHandler
+        _frmQuery = New frmQueryAuditDB
+        _frmQuery.ShowDialog()
+        ' Clearing the field after the modal dialog closes drops the WithEvents link to the form.
+        _frmQuery = Nothing
+ErrorHandler:
+    End Function
+
 
     ''' <summary>
     ''' These numbers are stored in the EventID column and read back from it. Existing values must

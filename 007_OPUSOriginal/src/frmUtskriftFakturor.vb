@@ -73,101 +73,6 @@ err_Renamed:
 
     End Sub
 
-    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
-
-        Dim bSSN As Boolean
-        Dim bPgBg As Boolean
-        Dim bLev, bShowAmount, bCopy, bPrintFaktura As Boolean
-        Dim djdn As Short
-        Dim PaymentType As EnumPaymentType
-
-        On Error GoTo err_Renamed
-
-        ' Monthly rows carry no invoice IDs, so there is nothing to print.
-        If optShow(1).Checked = True Then Exit Sub
-
-        For djdn = 0 To Me.DV.RowCount - 1
-            If IkkeNull(Me.DV.Rows(djdn).Cells(7).Value) <> "" And Me.DV.Rows(djdn).DefaultCellStyle.BackColor = Color.Gray Then
-
-                ' Assigned before every branch. The FR, DK and fi calls take no invoice ID
-                ' argument.
-                prnFaktId = CInt(Me.DV.Rows(djdn).Cells(7).Value)
-
-                Select Case OpusLang
-                    Case EnumOpusLang.NO
-                        ' The personal number is used only when column 1 holds a positive number
-                        ' and the checkbox is checked.
-                        bSSN = CBool(IIf(Val(Me.DV.Rows(djdn).Cells(1).Value) > 0 And Me.chkSSN.CheckState = 1, True, False))
-                        Select Case Me.cboInvoice.SelectedIndex
-                            ' For NO, combo indexes 1 and 2 print nothing.
-                            Case 1, 2
-                            Case Else
-                                If objWkr.UtsPG = True Then
-                                    bPgBg = True
-                                    bLev = False
-                                    bShowAmount = False
-                                    bCopy = False
-                                    bPrintFaktura = False
-                                    PrintSFaktura(bPgBg, bLev, bSSN, bShowAmount, bCopy, bPrintFaktura)
-                                Else
-                                    bPrintFaktura = True
-                                    bCopy = False
-                                    bShowAmount = True
-                                    bLev = False
-                                    bPgBg = False
-                                    PrintSFaktura(bPrintFaktura, bCopy, bSSN, bShowAmount, bLev, bPgBg)
-                                End If
-                        End Select
-                    Case EnumOpusLang.SE
-                        Select Case Me.cboInvoice.SelectedIndex
-                            Case 1, 2
-                                PrintDFaktura(prnFaktId, 3, "", Nothing, Nothing, 0, False, Nothing)
-                            Case Else
-                                PrintDFaktura(prnFaktId, 1, "", Nothing, Nothing, 0, False, Nothing)
-                        End Select
-                    Case EnumOpusLang.us
-                        Select Case Me.cboInvoice.SelectedIndex
-                            Case 1, 2
-                                PaymentType = EnumPaymentType.opEnumOther
-                                PrintInvoice(prnFaktId, 3, PaymentType, Nothing, 0, Nothing)
-                            Case Else
-                                PaymentType = EnumPaymentType.opEnumOther
-                                PrintInvoice(prnFaktId, 1, PaymentType, Nothing, 0, Nothing)
-                        End Select
-                    Case EnumOpusLang.FR
-                        Select Case Me.cboInvoice.SelectedIndex
-                            Case 1, 2
-                                PrintKwtPartialInvoice(1)
-                            Case Else
-                                PrintKwtInvoice()
-                        End Select
-                    Case EnumOpusLang.DK, EnumOpusLang.fi
-                        Select Case Me.cboInvoice.SelectedIndex
-                            Case 1, 2
-                                PrintKwtPartialInvoice(1)
-                            Case Else
-                                PrintKwtInvoice()
-                        End Select
-                    Case Else
-                        Select Case Me.cboInvoice.SelectedIndex
-                            Case 1, 2
-                                ' This branch passes the patient ID from column 14, not the
-                                ' invoice ID.
-                                PrintDelFaktura(1, Me.DV.Rows(djdn).Cells(14).Value, False)
-                            Case Else
-                                PrintFaktura(Me.DV.Rows(djdn).Cells(14).Value, False)
-                        End Select
-                End Select
-            End If
-        Next
-
-        Exit Sub
-
-err_Renamed:
-        MsgBox("frmUtskriftFakturor: cmdPrint_Click" & vbNewLine & Err.Number & " " & Err.Description, MsgBoxStyle.Exclamation)
-
-    End Sub
-
     Private Sub cmdPrintList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrintList.Click
 
         Dim sTemp As String
@@ -848,87 +753,6 @@ err_Renamed:
 
     End Sub
 
-    Public Sub mnuChangeDueDate_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuChangeDueDate.Popup
-        mnuChangeDueDate_Click(eventSender, eventArgs)
-
-    End Sub
-
-    Public Sub mnuChangeDueDate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuChangeDueDate.Click
-
-        On Error GoTo err_Renamed
-
-        If Me._rightClickedRow < 0 Then
-            Exit Sub
-        End If
-
-        ' The invoice ID comes from column 7, while the menu was gated on the patient ID in column
-        ' 14.
-        Dim bID As Integer = CInt(IkkeNullTall(Me.DV.Rows(Me._rightClickedRow).Cells(7).Value))
-
-
-        If bID <= 0 Then
-            Exit Sub
-        End If
-
-        dtmForFall = DV.Rows(Me._rightClickedRow).Cells(5).Value
-        ' Reset before the dialog so a True left from an earlier run cannot block this update.
-        bCancel = False
-
-        Dim op As Object = New ADODB.Recordset
-        ' Lock type 3 is optimistic, so the row can be edited and saved with Update below.
-        op.Open("SELECT PurreStatus, Forfall, NestePurring, RID FROM Betaling WHERE ID = " & bID, AdoCon, 3, 3)
-        If Not op.EOF Then
-            ' Reminder statuses 3 and 4 refuse the change with a warning. 4 is also the status the
-            ' hide-exported filter drops.
-            If op.Fields("PurreStatus").Value = 3 Then
-                UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus3"))
-            ElseIf op.Fields("PurreStatus").Value = 4 Then
-                UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus4"))
-            Else
-                Balanse.DefInstance.frmInngGiro2 = Me
-                Balanse.DefInstance.LoadType = 5
-                Balanse.DefInstance.dtmDate = dtmForFall
-                Balanse.DefInstance.ShowDialog()
-                If bCancel = False Then
-                    ' The old due date is taken before it is overwritten, for the journal text.
-                    Dim gDate As Date = op.Fields("Forfall").Value
-                    op.Fields("Forfall").Value = dtmForFall
-                    Dim dtmNP As Date
-                    ' The next reminder date is recomputed from the new due date according to the
-                    ' status. With DgForfallTilPurr1 = 14 and DgPurr1TilPurr2 = 10, status 0 gives
-                    ' due + 14 days and status 2 gives due + 14 + 10 + 28 = 52 days. Any other
-                    ' status keeps the old NestePurring.
-                    If IkkeNullTall(op.Fields("PurreStatus").Value) = 0 Then
-                        dtmNP = DateAdd(DateInterval.Day, objWkr.DgForfallTilPurr1, op.Fields("Forfall").Value)
-                        op.Fields("NestePurring").Value = dtmNP
-                    ElseIf op.Fields("PurreStatus").Value = 1 Then
-                        dtmNP = DateAdd(DateInterval.Day, objWkr.DgForfallTilPurr1 + objWkr.DgPurr1TilPurr2 + objWkr.DaysReminder, op.Fields("Forfall").Value)
-                        op.Fields("NestePurring").Value = dtmNP
-                    ElseIf op.Fields("PurreStatus").Value = 2 Then 'speciellt...
-                        dtmNP = DateAdd(DateInterval.Day, objWkr.DgForfallTilPurr1 + objWkr.DgPurr1TilPurr2 + 28, op.Fields("Forfall").Value)
-                        op.Fields("NestePurring").Value = dtmNP
-                    End If
-
-                    op.Update()
-                    Dim sString As String = LoadResString(4446) & " " & LoadResString(3651) & " " & gDate & " " & LoadResString(3652) & " " & dtmForFall & " , " & LoadResString(4423) & " " & Me.DV.Rows(_rightClickedRow).Cells(0).Value.ToString
-                    NewLineInJournal(bID, sString, CInt(IkkeNullTall(op.Fields("RID").Value)))
-
-                    ' Only the due date cell is refreshed; the row keeps its Gray choice.
-                    Me.DV.Rows(_rightClickedRow).Cells(5).Value = dtmForFall.ToShortDateString
-                End If
-            End If
-        End If
-        op.Close()
-        op = Nothing
-        Exit Sub
-
-err_Renamed:
-        ErrMod.VisErr("frmUtskriftFakturor, mEndreForfall_Click")
-        Err.Clear()
-
-
-    End Sub
-
     Private Sub NewLineInJournal(ByVal invoiceID As Integer, ByVal journalText As String, ByVal rid As Integer)
 
         Dim controller As New JournalController
@@ -981,36 +805,6 @@ err_Renamed:
         Return providerName
 
     End Function
-
-    Private Sub cmdInvoiceExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdInvoiceExport.Click
-
-        ' False after a monthly search, whose rows cannot be exported.
-        If Not Me._canExportInvoice Then
-            UserMessage.ShowWarning(ProjectResources.frmUtskriftFakturor_NoInvoiceToExport)
-            Exit Sub
-        End If
-
-        Dim invoices As List(Of Rome.Service.InvoiceExportItem) = GetInvoicesForExport()
-
-        If invoices.Count = 0 Then
-            UserMessage.ShowWarning(ProjectResources.frmUtskriftFakturor_NoInvoiceToExport)
-            Exit Sub
-        End If
-
-        ' Disabled while exporting so a second click cannot send the same invoices again.
-        Me.cmdInvoiceExport.Enabled = False
-
-        Dim oldCursor As Cursor = Me.Cursor
-        Me.Cursor = Cursors.WaitCursor
-
-        ' Notes from an earlier run are cleared so only this run's results show.
-        ClearExportNotes()
-        ExportToSvea(invoices)
-
-        Me.Cursor = oldCursor
-        Me.cmdInvoiceExport.Enabled = True
-
-    End Sub
 
     Private Sub ClearExportNotes()
 
@@ -1068,85 +862,6 @@ err_Renamed:
 
     End Function
 
-    Private Function GetValidationNote(ByVal invoice As Rome.Service.InvoiceExportItem, ByVal businessWithoutOCR As List(Of Integer), ByVal business As DataSet) As String
-
-        '   if wrong amount (<= 0 or > rem.amount)-> X
-        '   if mobile validation fails -> X
-        '   if invoice data validation fails -> X
-        '   if already exported -> X
-        '   return important notes, if any
-
-        Dim validationMessages As List(Of String) = New List(Of String)()
-
-        Dim amountValidationMessage As String = ValidateAmount(invoice).Trim()
-        If Not String.IsNullOrWhiteSpace(amountValidationMessage) Then
-            validationMessages.Add(amountValidationMessage)
-        End If
-
-        ' An already exported invoice reports only that fact, replacing any amount message.
-        Dim exportValidationMessage As String = ValidateExport(invoice).Trim()
-        If Not String.IsNullOrWhiteSpace(exportValidationMessage) Then
-            validationMessages.Clear()
-            validationMessages.Add(exportValidationMessage)
-        End If
-
-        ' The due date, OCR, mobile and invoice data checks run only when the amount and export
-        ' checks both passed. Their messages are joined, so several can show together.
-        If String.IsNullOrWhiteSpace(amountValidationMessage + exportValidationMessage) Then
-            validationMessages.AddRange({ValidateDueDate(invoice).Trim(), ValidateBusiness(invoice.BusinessActorId, businessWithoutOCR, business).Trim(), ValidatePatientMobile(invoice).Trim(), ValidateInvoiceData(invoice).Trim()})
-        End If
-
-        ' Passing checks add empty strings. Trim removes them only at the ends, so inner gaps can
-        ' show as repeated spaces. Any non-empty result means the invoice is not exported.
-        Return String.Join(" ", validationMessages).Trim()
-
-    End Function
-
-    Private Sub ExportToSvea(ByVal invoices As List(Of Rome.Service.InvoiceExportItem))
-
-        ' Fetched once and shared by every invoice in this run.
-        Dim business As DataSet = _opusGlobal.MainWebService.GetBusinessList()
-        Dim businessWithoutOCR As List(Of Integer) = GetBusinessWithoutOCR(invoices, business)
-        Dim exported As Integer = 0
-
-        For Each invoice As Rome.Service.InvoiceExportItem In invoices
-
-            Dim validationNote As String = GetValidationNote(invoice, businessWithoutOCR, business)
-
-            If Not String.IsNullOrWhiteSpace(validationNote) Then
-                DV.Rows(invoice.GridRowIndex).Cells(16).Value = validationNote
-            Else
-                Dim errorMessage As String = ""
-                ' Each invoice is exported on its own, so one failure does not stop the rest.
-                Dim exportGuid As Guid = InvoiceExport.ExportInvoices(ExportFormatEnum.SveaExport, "", _opusGlobal.ActiveUser.UserID, CType(invoice.Status, InvoiceStatusEnum), New List(Of Integer) From {invoice.InvoiceId}, errorMessage)
-
-                ' An empty Guid means the export failed, and errorMessage goes to the notes column
-                ' of that row.
-                If exportGuid = New Guid() Then
-                    DV.Rows(invoice.GridRowIndex).Cells(16).Value = errorMessage
-                Else
-                    ' On success the grid shows today as the export date and the provider's due
-                    ' date. Only the grid is changed here.
-                    DV.Rows(invoice.GridRowIndex).Cells(15).Value = DateTime.Now.ToShortDateString()
-                    DV.Rows(invoice.GridRowIndex).Cells(5).Value = GetSveaDueDate()
-
-                    ' Send notification
-                    Dim notificator As New PaymentLinkNotitication()
-                    notificator.SMSNotification(ExportFormatEnum.SveaExport, exportGuid, _opusGlobal.ActiveEmployee.ActorID, invoice.BusinessActorId)
-
-                    exported += 1
-                End If
-            End If
-        Next
-
-        If exported > 0 Then
-            UserMessage.ShowInformation(String.Format(ProjectResources.frmUtskriftFakturor_NumberExportedInvoices, exported, GetExportProviderName(ExportFormatEnum.SveaExport)))
-        Else
-            UserMessage.ShowWarning(ProjectResources.frmUtskriftFakturor_NoInvoicesExported)
-        End If
-
-    End Sub
-
     Private Function ValidateAmount(ByVal invoice As Rome.Service.InvoiceExportItem) As String
 
         ' Zero remaining is reported as already paid. A negative amount gets its own message.
@@ -1187,30 +902,6 @@ err_Renamed:
         End If
 
         Return ""
-
-    End Function
-
-    Private Function ValidatePatientMobile(ByVal invoice As Rome.Service.InvoiceExportItem) As String
-
-        Dim customer As DataRow = _opusGlobal.MainWebService.GetCustomerByID(invoice.ActorId).Tables(0).Rows(0)
-
-        ' Only patients need a valid mobile number; other actor types pass.
-        If CInt(customer("ActorType")) = ActorTypeEnum.PATIENT Then
-            Dim mobile As String = customer("Mobile").ToString()
-            Dim validationMessage As String = ""
-
-            If Not New SMS(invoice.BusinessActorId).CheckMobile(mobile, validationMessage) Then Return validationMessage
-        End If
-
-        Return ""
-
-    End Function
-
-    Private Function ValidateInvoiceData(ByVal invoice As Rome.Service.InvoiceExportItem) As String
-
-        Dim validationMessage As String = ""
-        modFaktura.ValidateInvoiceData(invoice.ActorId, ExportFormatEnum.SveaExport, invoice.BusinessActorId, validationMessage)
-        Return validationMessage
 
     End Function
 

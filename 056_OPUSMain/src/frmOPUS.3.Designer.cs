@@ -669,6 +669,7 @@ namespace OPUS.Main
             this.mnuActivityEventLog.Name = "mnuActivityEventLog";
             this.mnuActivityEventLog.Size = new System.Drawing.Size(238, 22);
             this.mnuActivityEventLog.Text = "Activity Event Log";
+            this.mnuActivityEventLog.Click += new System.EventHandler(this.mnuActivityEventLog_Click);
             // 
             // mnuAuthorizationAssignment
             // 
@@ -1157,6 +1158,7 @@ namespace OPUS.Main
             this.mnuActivityAuditing.Size = new Size(239, 22);
             this.mnuActivityAuditing.Text = "Activity Auditing";
             this.mnuActivityAuditing.Visible = false;
+            this.mnuActivityAuditing.Click += new System.EventHandler(mnuActivityAuditing_Click);
             //
             // mnuAllProvInfo
             //

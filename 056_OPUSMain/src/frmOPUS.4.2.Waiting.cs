@@ -366,17 +366,7 @@ namespace OPUS.Main
             OpenReportsOralHealth();
         }
 
-        // waits for: The name 'OpenSetupAllAuditing' does not exist in the current context
-        private void mnuActivityAuditing_Click(object sender, EventArgs e)
-        {
-            OpenSetupAllAuditing();
-        }
 
-        // waits for: The name 'OpenReportsAuditing' does not exist in the current context
-        private void mnuActivityEventLog_Click(object sender, EventArgs e)
-        {
-            OpenReportsAuditing();
-        }
 
         // waits for: The name 'OpenWaitingList' does not exist in the current context
         private void mnuPatientWaitingList_Click(object sender, EventArgs e)

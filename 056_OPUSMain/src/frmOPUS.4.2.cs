@@ -108,10 +108,17 @@ namespace OPUS.Main
         #region Follow-up and reports
 
         #region mnuActivityAuditing_Click
+        private void mnuActivityAuditing_Click(object sender, EventArgs e)
+        {
+            OpenSetupAllAuditing();
+        }
 
         #endregion
         #region mnuActivityEventLog_Click
-
+        private void mnuActivityEventLog_Click(object sender, EventArgs e)
+        {
+            OpenReportsAuditing();
+        }
 
         #endregion
         #region mnuRecieptsInvoices_Click

@@ -232,8 +232,6 @@ namespace OPUS.Main
             mnuChildrensDentalCare.Click += new System.EventHandler(mnuChildrensDentalCare_Click);
             // line 718
             mnuRefEpi.Click += new System.EventHandler(mnuRefEpi_Click);
-            // line 732
-            this.mnuActivityEventLog.Click += new System.EventHandler(this.mnuActivityEventLog_Click);
             // line 739
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
             // line 792
@@ -298,8 +296,6 @@ namespace OPUS.Main
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             // line 1221
             this.galbemexSamhandlingLinkToolStripMenuItem.Click += new System.EventHandler(this.galbemexSamhandlingLinkToolStripMenuItem_Click);
-            // line 1253
-            this.mnuActivityAuditing.Click += new System.EventHandler(mnuActivityAuditing_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
             // line 1282

@@ -47,26 +47,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'OpenAuditAdminDB' and no accessible extension method 'OpenAuditAdminDB' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuSetupAllAuditing</c>
-        /// toolstrip control.
-        /// </summary>
-        private void OpenSetupAllAuditing()
-        {
-            try
-            {
-                this.Refresh();
-
-                // The audit admin is opened by the classic service itself. No form is returned
-                // here.
-                ClassicServiceObject.OpenAuditAdminDB();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
         // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
         /// <summary>
@@ -282,32 +262,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'OpenQueryAdminDB' and no accessible extension method 'OpenQueryAdminDB' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuReportsAuditing</c> control.
-        /// </summary>
-        private void OpenReportsAuditing()
-        {
-            try
-            {
-                this.Refresh();
-                // The test is exact equality, so only Ctrl on its own opens the activity audit
-                // view through the message broker. Ctrl combined with Shift or Alt, or no
-                // modifier, opens the query admin instead.
-                if (Control.ModifierKeys == Keys.Control)
-                {
-                    OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(this, new OPUS.BusinessLogic.EventArg.OpenView.OpenActivityAuditEventArgs());
-                }
-                else
-                {
-                    ClassicServiceObject.OpenQueryAdminDB();
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
 
         // waits for: The type or namespace name 'RecallUI' could not be found
         /// <summary>

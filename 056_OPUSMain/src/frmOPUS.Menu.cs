@@ -649,6 +649,52 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuSetupAllAuditing</c>
+        /// toolstrip control.
+        /// </summary>
+        private void OpenSetupAllAuditing()
+        {
+            try
+            {
+                this.Refresh();
+
+                // The audit admin is opened by the classic service itself. No form is returned
+                // here.
+                ClassicServiceObject.OpenAuditAdminDB();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuReportsAuditing</c> control.
+        /// </summary>
+        private void OpenReportsAuditing()
+        {
+            try
+            {
+                this.Refresh();
+                // The test is exact equality, so only Ctrl on its own opens the activity audit
+                // view through the message broker. Ctrl combined with Shift or Alt, or no
+                // modifier, opens the query admin instead.
+                if (Control.ModifierKeys == Keys.Control)
+                {
+                    OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(this, new OPUS.BusinessLogic.EventArg.OpenView.OpenActivityAuditEventArgs());
+                }
+                else
+                {
+                    ClassicServiceObject.OpenQueryAdminDB();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
     #endregion frmOPUS
 }

@@ -62,7 +62,9 @@ namespace OPUS.UI.General
 		// frmRptFDoctorCert2's designer; likewise General.
 		LongString = General,
 		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
-		Control = General
+		Control = General,
+		// new (s7-h): 007's frmQueryAuditDB designer; likewise General.
+		OpusUniqueidentifier = General
 	}
 
 	/// <summary>
@@ -219,7 +221,9 @@ namespace OPUS.UI.General
 		// 055's frmPrintRecallCard prints the recall cards (rptRecallCard) with it: the RecallCard profile.
 		ReminderCard = RecallCard,
 		// 055's frmBooking prints the booking's appointment card (rptMiniAppmtCard, as frmScheduler does) with it.
-		Print = AppmtCard
+		Print = AppmtCard,
+		// 007's frmUtskriftFakturor prints its invoice list (rptPrintListInvoices) with it: the List type.
+		ReportPrintList = List
 	}
 
 	/// <summary>

@@ -87,6 +87,16 @@ namespace OPUS.Main
         // new: 007 Journal's audits of a printed dialogue, remittance and remittance response (AuditRegister*Printed).
         JournalRegisterDialoguePrinted = 81,
         Registerskickatremissblankett = 82,
-        JournalRegisterRemittanceResponsePrinted = 83
+        JournalRegisterRemittanceResponsePrinted = 83,
+        // new: 007 frmQueryAuditDB's country lists (Iceland, Norway, Sweden), its grid's text rules and its event list name these.
+        VisitCancelled = 84, VisitScheduled = 85, VisitNoCall = 86, LegemidlerUttaksOnsketidspunktEndret = 87,
+        LegemidlerDosertidspunktEndret = 88, LegemidlerBrukerAktiv = 89, LegemidlerBrukerBytaktiv = 90, LegemidlerMedanesAktiv = 91,
+        LegemidlerMedanesBytaktiv = 92, LegemidlerLSPAktiv = 93, LegemidlerLSPBytaktiv = 94, LegemidlerAnnenAktiv = 95,
+        LegemidlerAnnenBytaktiv = 96, LegemidlerDoseringEndret = 97, LegemidlerDosepakketypeEndret = 98, LegemidlerVaresystemEndret = 99,
+        UpdateJournalNotat = 100, ReadJournalNotat = 101, SignJournalNotat = 102, OppfÿlgingForslagEndret = 103,
+        EpikriseForslagEndret = 104, EpikriseNotatEndret = 105, LòkemedelsforMedicinListaDBLocalDelete = 106, AppointmentScheduled = 107,
+        AppointmentCancelled = 108, AppointmentNoCall = 109, AgreementScheduled = 110, AgreementCancelled = 111,
+        AgreementNoCall = 112, AddedMedisine = 113, ChangedMedisine = 114, AddedMedisineFromMPF = 115,
+        TreatmentTimeSyncDeactivated = 116, TreatmentTimeSyncActivated = 117
     }
 }

@@ -14,6 +14,11 @@ namespace OPUS.BusinessLogic.Enums
         Payzmart = 6,
         PayEx = 7,
         Rivr = 8,
-        NEW_FORMAT = 9
+        NEW_FORMAT = 9,
+        // 007's frmUtskriftFakturor names the providers under these names (GetExportProviderName).
+        SveaExport = SveaFinans,
+        CredicareExport = CREDICARE,
+        PayzmartExport = Payzmart,
+        PayexExport = PayEx
     }
 }

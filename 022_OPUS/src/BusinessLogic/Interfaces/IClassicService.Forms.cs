@@ -8,7 +8,6 @@ namespace OPUS.BusinessLogic.Interfaces
     public partial interface IClassicService
     {
         void DoDividePayment(long recordID, double amount, long code, long triggerRecordID, long invoiceID);
-        System.Windows.Forms.Form GetPrintInvoicesList();
         System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
         System.Windows.Forms.Form GetTurnOverSurveyForm2();
         System.Windows.Forms.Form GetPaymentSurveyForm(bool isStartedFromElderix);
@@ -40,9 +39,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
         void ExportDG();
-        void OpenAuditAdminDB();
-        void OpenQueryAdminDB();
-        System.Windows.Forms.Form OpenAnnouncementSearch();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
         System.Windows.Forms.Form GetGalbemexLinkAppRec();
         System.Windows.Forms.Form GetHELFOLinkSettings();

@@ -1,0 +1,20 @@
+' Written from its caller (frmUtskriftFakturor chooses the invoice print by OpusLang with it): DK, NO, SE and fi are
+' OpusLang's indexes (Denmark 0, Norway 1, Sweden 2, Finland 3, as RallavikLangType); us and FR have no index in this
+' version: new values that OpusLang never gives (4 is Holland, 5 all languages, 6 Iceland), so their branches do not run.
+Friend Enum EnumOpusLang As Short
+    DK = 0
+    NO = 1
+    SE = 2
+    fi = 3
+    us = 7 ' new
+    FR = 8 ' new
+End Enum
+
+' Written: no piece holds the form's constructor, so nothing ran the designer's InitializeComponent (Designer.vb);
+' Service.GetPrintInvoicesList creates the form with New.
+Partial Friend Class frmUtskriftFakturor
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+End Class
