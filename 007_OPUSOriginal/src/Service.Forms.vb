@@ -185,15 +185,6 @@ ErrorHandler:
 
 
 
-    Function GetCfgDigitalNorradorForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgDigitalNorradorForm
-        Try
-            Return New frmDigitalNorrador
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     Function GetCfgAccLinkForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgAccLinkForm
         Try
             Return New frmCfgAccLink

@@ -307,7 +307,7 @@ ErrorHandler:
         End Try
     End Function
     ' s7-h: the registry search frmAnnouncementSearch, the invoice list frmUtskriftFakturor and the audit dialogs (clsAudit's
-    ' QueryAuditDB/AdminAuditDB over frmQueryAuditDB/frmAdminAuditDB) build now.
+    ' QueryAuditDB/AdminAuditDB over frmQueryAuditDB/frmAdminAuditDB) build now, and the X-ray link settings frmDigitalNorrador.
     Function OpenAnnouncementSearch() As Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenAnnouncementSearch
         On Error GoTo ErrorHandler
         Return New frmAnnouncementSearch
@@ -333,4 +333,12 @@ ErrorHandler:
     Sub OpenAuditAdminDB() Implements BusinessLogic.Interfaces.IClassicService.OpenAuditAdminDB
         Audit.AdminAuditDB()
     End Sub
+    Function GetCfgDigitalNorradorForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgDigitalNorradorForm
+        Try
+            Return New frmDigitalNorrador
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

@@ -1,4 +1,4 @@
-' Left out (frm* and the *.Competing.vb name): the older copies of frmDigitalNorrador's members, moved unchanged out of frmDigitalNorrador.vb (the handlers without Handles, Permission.Write on Clinic, no Sidexis setting) and frmDigitalNorrador.2.vb (handlers without Handles); the newer copies in frmDigitalNorrador.2.2.vb and .4.vb build (Handles clauses, the Kassakompis permission, the Sidexis unique-id setting read before InitTabs), as do .5.vb's _isFacad and _opusChryptoKey.
+' Left out (frm* and the *.Competing.vb name): the older copies of frmDigitalNorrador's members, moved unchanged out of frmDigitalNorrador.vb (handlers without Handles, no Sidexis setting) and frmDigitalNorrador.2.vb (handlers without Handles, eCaller.XRayLink); the newer copies in frmDigitalNorrador.2.2.vb and .4.vb build (Handles clauses, the Sidexis unique-id setting read before InitTabs), as do .5.vb's _isFacad and _opusChryptoKey. Only SetPermission builds from .vb: its newer copy (the Kassakompis permission) waits in frmDigitalNorrador.Waiting.vb.
 Imports OPUS.UI.General
 Imports OPUS.UI.Main
 Imports OPUS.Main
@@ -140,16 +140,6 @@ Partial Friend Class frmDigitalNorrador
 		Translate()
 		SetPermission()
 		InitTabs()
-	End Sub
-	Private Sub SetPermission()
-		With PermissionProvider
-			.SetState(cmdCopyFrom, True)
-			.SetEntity(cmdCopyFrom, Entity.Clinic)
-			.SetPermission(cmdCopyFrom, Permission.Write)
-			.SetState(cmdCopyTo, True)
-			.SetEntity(cmdCopyTo, Entity.Clinic)
-			.SetPermission(cmdCopyTo, Permission.Write)
-		End With
 	End Sub
 	Private Sub InitTabs()
 		LoadGlbXRayLinks()

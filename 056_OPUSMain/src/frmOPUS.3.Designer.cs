@@ -259,6 +259,7 @@ namespace OPUS.Main
             this.mnuInvoices.Name = "mnuInvoices";
             this.mnuInvoices.Size = new System.Drawing.Size(215, 22);
             this.mnuInvoices.Text = "Invoices";
+            this.mnuInvoices.Click += new System.EventHandler(this.mnuInvoices_Click);
             //
             // toolStripSeparator7
             //

@@ -176,8 +176,6 @@ namespace OPUS.Main
             mnuEmptyHealthDeclaration.Click += new System.EventHandler(mnuEmptyHealthDeclaration_Click);
             // line 281
             this.mnuPrintoutLabels.Click += new System.EventHandler(this.menuPrintoutLabels_Click);
-            // line 295
-            this.mnuInvoices.Click += new System.EventHandler(this.mnuInvoices_Click);
             // line 308
             this.mnuPrintScreen.Click += new System.EventHandler(this.mnuPrintScreen_Click);
             // line 339

@@ -379,12 +379,6 @@ namespace OPUS.Main
             UserMessage.ShowInformation(string.Format("{0}\n{1}\n{2}", Properties.Resources.frmOpus_msgOpenCostEstimate, Properties.Resources.frmOpus_msgOpenCostEstimate2, Properties.Resources.frmOpus_msgOpenCostEstimate3));
         }
 
-        // waits for: The name 'OpenPrintInvoicesList' does not exist in the current context
-        private void mnuInvoices_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenPrintInvoicesList();
-        }
-
         // waits for: 'UISeTVR2008' does not contain a definition for 'TandenCheckPatient' and no accessible extension method 'TandenCheckPatient' accepting a first argument of type 'UISeTVR2008' could be found
         private void tandenCheckPatientToolStripMenuItem_Click(object sender, EventArgs e)
         {

@@ -366,6 +366,11 @@ namespace OPUS.Main
         {
         }
 
+        private void mnuInvoices_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenPrintInvoicesList();
+        }
+
 
 
 

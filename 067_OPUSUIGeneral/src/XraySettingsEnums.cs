@@ -12,7 +12,9 @@ namespace OPUS.UI.General
 		/// Tells a shared settings form which caller opened it.
 		/// </summary>
 		PrintSettings,		
-		XRaySettings
+		XRaySettings,
+		// 007's frmDigitalNorrador (the X-ray link settings) names the X-ray caller so: the computers with general X-ray settings.
+		Original_General = XRaySettings
 	}
 	#endregion
 

@@ -710,5 +710,10 @@ namespace OPUS.Global
                 throw;
             }
         }
+
+        // 007's frmDigitalNorrador reads the Sidexis setting by these names: 070's OpusDBPredef seeds it in group 9000,
+        // code 33 ("Show patientno and SSN in X-ray settings for Sidexis").
+        public enum SettingsField { XRayLinkSettings = 9000 }
+        public enum XRayLinkSettings : byte { ShowBoxUniqueIdForSidexis = 33 }
     }
 }

@@ -19,7 +19,6 @@ namespace OPUS.BusinessLogic.Interfaces
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
         void OpenPeriodontal(bool deleted);
         System.Windows.Forms.Form GetCfgAccLinkForm();
-        System.Windows.Forms.Form GetCfgDigitalNorradorForm();
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         bool OKToOpenBalance(short loadType);
