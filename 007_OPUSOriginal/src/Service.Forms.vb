@@ -185,15 +185,6 @@ ErrorHandler:
 
 
 
-    Function GetCfgAccLinkForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgAccLinkForm
-        Try
-            Return New frmCfgAccLink
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     ''' <summary>
     ''' Opens the periodontal chart only when a patient is selected. The deleted flag is passed
     ''' through to StartPerio.

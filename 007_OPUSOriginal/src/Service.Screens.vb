@@ -307,7 +307,7 @@ ErrorHandler:
         End Try
     End Function
     ' s7-h: the registry search frmAnnouncementSearch, the invoice list frmUtskriftFakturor and the audit dialogs (clsAudit's
-    ' QueryAuditDB/AdminAuditDB over frmQueryAuditDB/frmAdminAuditDB) build now, and the X-ray link settings frmDigitalNorrador.
+    ' QueryAuditDB/AdminAuditDB over frmQueryAuditDB/frmAdminAuditDB) build now, and the X-ray link settings frmDigitalNorrador and the accounts link frmCfgAccLink (its Load and OK wait).
     Function OpenAnnouncementSearch() As Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenAnnouncementSearch
         On Error GoTo ErrorHandler
         Return New frmAnnouncementSearch
@@ -336,6 +336,14 @@ ErrorHandler:
     Function GetCfgDigitalNorradorForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgDigitalNorradorForm
         Try
             Return New frmDigitalNorrador
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+    Function GetCfgAccLinkForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetCfgAccLinkForm
+        Try
+            Return New frmCfgAccLink
         Catch ex As System.Exception
             VisErr(ex)
             Return Nothing

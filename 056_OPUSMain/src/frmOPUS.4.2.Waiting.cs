@@ -27,12 +27,6 @@ namespace OPUS.Main
             OpenSetupEmpDentalRecord();
         }
 
-        // waits for: The name 'OpenSetupWorkstationDigitalImaging' does not exist in the current context
-        private void mnuDigtalImgSoftw_Click(object sender, EventArgs e)
-        {
-            OpenSetupWorkstationDigitalImaging();
-        }
-
         // waits for: The name 'OpenPaymentSurvey' does not exist in the current context
         private void mnuPaymentSurvey_Click(object sender, EventArgs e)
         {

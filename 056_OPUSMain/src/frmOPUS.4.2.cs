@@ -48,7 +48,10 @@ namespace OPUS.Main
 
         #endregion
         #region mnuDigtalImgSoftw_Click
-
+        private void mnuDigtalImgSoftw_Click(object sender, EventArgs e)
+        {
+            OpenSetupWorkstationDigitalImaging();
+        }
 
         #endregion
         #region mnuSocialSecurityClaimRate_Click

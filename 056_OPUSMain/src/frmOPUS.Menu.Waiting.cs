@@ -23,30 +23,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'Service' does not contain a definition for 'GetCfgAccLinkForm' and no accessible extension method 'GetCfgAccLinkForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuSetupWorkstationAccounLink</c> control.
-        /// </summary>
-        private void OpenSetupWorkstationAccountingLink()
-        {
-            try
-            {
-                // Refresh forces an immediate repaint of the main window before the possibly slow
-                // form creation, so closed menus do not leave stale pixels.
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetCfgAccLinkForm();
-                // A null form means the classic service has nothing to show. No message is given.
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
 
         // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
         /// <summary>

@@ -651,6 +651,29 @@ namespace OPUS.Main
         }
 
         /// <summary>
+        /// Handles the Click-event for the <c>mnuSetupWorkstationAccounLink</c> control.
+        /// </summary>
+        private void OpenSetupWorkstationAccountingLink()
+        {
+            try
+            {
+                // Refresh forces an immediate repaint of the main window before the possibly slow
+                // form creation, so closed menus do not leave stale pixels.
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetCfgAccLinkForm();
+                // A null form means the classic service has nothing to show. No message is given.
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
         /// Handles the Click-event for the <c>mnuSetupAllAuditing</c>
         /// toolstrip control.
         /// </summary>

@@ -58,6 +58,7 @@ namespace OPUS.Main
             _objGlobal.DelOpenSePaymentSpecificationByID = OpusGlobal_OpenSEPaymentSpecification;
             _objGlobal.DelOpenSePaymentSpecificationByGUID = OpusGlobal_OpenSEPaymentSpecificationByGUID;
             _objGlobal.DelOpenBookRecall = OpusGlobal_OpenBookRecall;
+            _objGlobal.DelOpenAnnouncementSearch = OpusGlobal_OpenAnnouncementSearch;
             _objGlobal.DelCreateBooking = OpusGlobal_CreateBooking;
             _objGlobal.OpenActor += OpusGlobal_OpenCustomerFormByID;
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
@@ -148,7 +149,9 @@ namespace OPUS.Main
             this.mnuGeneral.Click += new EventHandler(this.mnuGeneral_Click);
             SetUp(this.mnuOptAppointmentBook, "mnuOptAppointmentBook", "Appointment book");
             SetUp(this.mnuDigtalImgSoftw, "mnuDigtalImgSoftw", "Digital imaging software");
+            this.mnuDigtalImgSoftw.Click += new EventHandler(this.mnuDigtalImgSoftw_Click);
             SetUp(this.mnuAccountingSoftw, "mnuAccountingSoftw", "Accounting software");
+            this.mnuAccountingSoftw.Click += new EventHandler(this.mnuAccountingSoftw_Click);
             SetUp(this.mnuPaymentTerminal, "mnuPaymentTerminal", "Payment terminal");
             SetUp(this.mnuSignatureDevice, "mnuSignatureDevice", "Signature device");
             SetUp(this.mnuPrinterSetup, "mnuPrinterSetup", "Printer setup");

@@ -452,12 +452,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenSetupWorkstationAccountingLink' does not exist in the current context
-        private void mnuAccountingSoftw_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenSetupWorkstationAccountingLink();
-        }
-
 
 
         // waits for: The name 'BackupDatabase' does not exist in the current context

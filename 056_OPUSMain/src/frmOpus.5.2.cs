@@ -371,6 +371,11 @@ namespace OPUS.Main
             OpenPrintInvoicesList();
         }
 
+        private void mnuAccountingSoftw_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupWorkstationAccountingLink();
+        }
+
 
 
 

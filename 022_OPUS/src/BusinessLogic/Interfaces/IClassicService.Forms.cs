@@ -18,7 +18,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
         void OpenPeriodontal(bool deleted);
-        System.Windows.Forms.Form GetCfgAccLinkForm();
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         bool OKToOpenBalance(short loadType);

@@ -50,11 +50,12 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA130008();
         void PrintIA050620_09();
         System.Windows.Forms.Form GetSESubscriptionForm();
-        // s7-h: 007's frmAnnouncementSearch, frmUtskriftFakturor, the audit dialogs and frmDigitalNorrador build now.
+        // s7-h: 007's frmAnnouncementSearch, frmUtskriftFakturor, the audit dialogs, frmDigitalNorrador and frmCfgAccLink build now.
         System.Windows.Forms.Form GetPrintInvoicesList();
         void OpenAuditAdminDB();
         void OpenQueryAdminDB();
         System.Windows.Forms.Form OpenAnnouncementSearch();
         System.Windows.Forms.Form GetCfgDigitalNorradorForm();
+        System.Windows.Forms.Form GetCfgAccLinkForm();
     }
 }
