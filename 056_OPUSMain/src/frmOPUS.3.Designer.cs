@@ -259,6 +259,7 @@ namespace OPUS.Main
             this.mnuInvoices.Name = "mnuInvoices";
             this.mnuInvoices.Size = new System.Drawing.Size(215, 22);
             this.mnuInvoices.Text = "Invoices";
+            this.mnuInvoices.Click += new System.EventHandler(this.mnuInvoices_Click);
             //
             // toolStripSeparator7
             //
@@ -670,6 +671,7 @@ namespace OPUS.Main
             this.mnuActivityEventLog.Name = "mnuActivityEventLog";
             this.mnuActivityEventLog.Size = new System.Drawing.Size(238, 22);
             this.mnuActivityEventLog.Text = "Activity Event Log";
+            this.mnuActivityEventLog.Click += new System.EventHandler(this.mnuActivityEventLog_Click);
             // 
             // mnuAuthorizationAssignment
             // 
@@ -1158,6 +1160,7 @@ namespace OPUS.Main
             this.mnuActivityAuditing.Size = new Size(239, 22);
             this.mnuActivityAuditing.Text = "Activity Auditing";
             this.mnuActivityAuditing.Visible = false;
+            this.mnuActivityAuditing.Click += new System.EventHandler(mnuActivityAuditing_Click);
             //
             // mnuAllProvInfo
             //

@@ -27,12 +27,6 @@ namespace OPUS.Main
             OpenSetupEmpDentalRecord();
         }
 
-        // waits for: The name 'OpenSetupWorkstationDigitalImaging' does not exist in the current context
-        private void mnuDigtalImgSoftw_Click(object sender, EventArgs e)
-        {
-            OpenSetupWorkstationDigitalImaging();
-        }
-
         // waits for: The name 'OpenPatientNotepad' does not exist in the current context
         private void mnuNotes_Click(object sender, EventArgs e)
         {
@@ -330,17 +324,7 @@ namespace OPUS.Main
             OpenToolsExportPatOpus();
         }
 
-        // waits for: The name 'OpenSetupAllAuditing' does not exist in the current context
-        private void mnuActivityAuditing_Click(object sender, EventArgs e)
-        {
-            OpenSetupAllAuditing();
-        }
 
-        // waits for: The name 'OpenReportsAuditing' does not exist in the current context
-        private void mnuActivityEventLog_Click(object sender, EventArgs e)
-        {
-            OpenReportsAuditing();
-        }
 
         // waits for: The name 'OpenWaitingList' does not exist in the current context
         private void mnuPatientWaitingList_Click(object sender, EventArgs e)

@@ -48,7 +48,10 @@ namespace OPUS.Main
 
         #endregion
         #region mnuDigtalImgSoftw_Click
-
+        private void mnuDigtalImgSoftw_Click(object sender, EventArgs e)
+        {
+            OpenSetupWorkstationDigitalImaging();
+        }
 
         #endregion
         #region mnuSocialSecurityClaimRate_Click
@@ -111,10 +114,17 @@ namespace OPUS.Main
         #region Follow-up and reports
 
         #region mnuActivityAuditing_Click
+        private void mnuActivityAuditing_Click(object sender, EventArgs e)
+        {
+            OpenSetupAllAuditing();
+        }
 
         #endregion
         #region mnuActivityEventLog_Click
-
+        private void mnuActivityEventLog_Click(object sender, EventArgs e)
+        {
+            OpenReportsAuditing();
+        }
 
         #endregion
         #region mnuRecieptsInvoices_Click

@@ -366,6 +366,16 @@ namespace OPUS.Main
         {
         }
 
+        private void mnuInvoices_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenPrintInvoicesList();
+        }
+
+        private void mnuAccountingSoftw_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenSetupWorkstationAccountingLink();
+        }
+
 
 
 

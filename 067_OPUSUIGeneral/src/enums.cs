@@ -71,7 +71,9 @@ namespace OPUS.UI.General
 		// designer) is String under its VB upgrade name.
 		que01 = General, Tekst = General, String_Renamed = String,
 		// 007's frm_NAV0807 designer (s7-O); likewise General.
-		Plain = General
+		Plain = General,
+		// new (s7-h): 007's frmQueryAuditDB designer; likewise General.
+		OpusUniqueidentifier = General
 	}
 
 	/// <summary>
@@ -239,7 +241,9 @@ namespace OPUS.UI.General
 		PreviewLocal = PrintPreview,
 		Smart = Standard,
 		// 055's SchedulerUI prints the day, the view and the patients from-to as plain reports with it: the Standard profile.
-		PrintAll = Standard
+		PrintAll = Standard,
+		// 007's frmUtskriftFakturor prints its invoice list (rptPrintListInvoices) with it: the List type.
+		ReportPrintList = List
 	}
 
 	/// <summary>

@@ -61,5 +61,12 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetRptTHDForm();
         System.Windows.Forms.Form GetListEpikrisForm();
         System.Windows.Forms.Form GetNotepadForm();
+        // s7-h: 007's frmAnnouncementSearch, frmUtskriftFakturor, the audit dialogs, frmDigitalNorrador and frmCfgAccLink build now.
+        System.Windows.Forms.Form GetPrintInvoicesList();
+        void OpenAuditAdminDB();
+        void OpenQueryAdminDB();
+        System.Windows.Forms.Form OpenAnnouncementSearch();
+        System.Windows.Forms.Form GetCfgDigitalNorradorForm();
+        System.Windows.Forms.Form GetCfgAccLinkForm();
     }
 }
