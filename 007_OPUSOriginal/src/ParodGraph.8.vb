@@ -4,7 +4,6 @@ Partial Public Class ParodGraph
     Inherits System.Windows.Forms.UserControl
 
     'Andra konstanter
-    Const constSngSpace As Single = 100!
 
     ''' <summary>
     ''' Draws the bleeding row under one tooth: one, two or three groups of six cells, depending on

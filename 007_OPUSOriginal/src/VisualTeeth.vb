@@ -28,7 +28,6 @@ Partial Public Class VisualTeeth
     Dim objGraphicToothRow As clsGraphicToothRow
     Dim objGraphicTooth As clsGraphicTooth
 
-    Const constStrPlaqueColorPrint As Integer = &H808080
     ''' <summary>
     ''' Starts as False.
     ''' </summary>

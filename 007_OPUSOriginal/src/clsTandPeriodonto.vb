@@ -529,4 +529,14 @@ End Class
     End Property
 
 
+    Public Property ExamineType() As ParodGraph.EnumExamine
+        Get
+            ExamineType = mvarExamineType
+        End Get
+        Set(ByVal Value As ParodGraph.EnumExamine)
+            mvarExamineType = Value
+        End Set
+    End Property
+
+    Private mvarExamineType As ParodGraph.EnumExamine
 End Class

@@ -19,7 +19,7 @@ Partial Class frmTeeth
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Public WithEvents Teeth1 As OPUS.UI.userControls.Teeth
+    Public WithEvents Teeth1 As Teeth
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.
     'Do not modify it using the code editor.
@@ -27,7 +27,7 @@ Partial Class frmTeeth
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmTeeth))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.Teeth1 = New OPUS.UI.userControls.Teeth
+        Me.Teeth1 = New Teeth
         Me.SuspendLayout()
         '
         'Teeth1
