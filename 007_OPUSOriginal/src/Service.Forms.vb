@@ -210,22 +210,6 @@ ErrorHandler:
         End Try
     End Function
 
-    ''' <summary>
-    ''' Opens the periodontal chart only when a patient is selected. The deleted flag is passed
-    ''' through to StartPerio.
-    ''' </summary>
-    Sub OpenPeriodontal(ByVal deleted As Boolean) Implements BusinessLogic.Interfaces.IClassicService.OpenPeriodontal
-        On Error GoTo ErrorHandler
-
-        If Not CheckIfActorIsSelected(Data.Main.ActorType.cust) Then Exit Sub
-
-        StartPerio(True, 0, Nothing, deleted)
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Sub
 
     ''' <summary>
     ''' Same form as GetOutstandingSurvey, switched into another view by the

@@ -162,4 +162,37 @@ Partial Public Class clsPerio
 
 
 
+    ''' <summary>
+    ''' Returns bSaved, not a result from Display. If an error occurs before the assignment below,
+    ''' the function returns False.
+    ''' </summary>
+    Public Function StartPerio(Optional ByVal bOnlyShow As Boolean = False, Optional ByVal lngPerioID As Integer = 0, Optional ByVal bShowDeleted As Boolean = False, Optional ByVal bShowFurc1525 As Boolean = True, Optional ByVal bViseu As Boolean = False, Optional ByVal varIntMissingTeeth As Object = Nothing) As Boolean
+
+        On Error GoTo StartPerio_Error
+
+        With PerioComponent
+            .IniConnection2(AdoCon.ConnectionString.ToString)
+            If bShowDeleted Then
+                .DisplayDeleted(OpusGlobal.Instance.ActiveComputer.ComputerID, GLBDateFormat, "rptStandard", bOnlyShow, lngPerioID, bShowFurc1525, bViseu, varIntMissingTeeth)
+            Else
+                .Display(OpusGlobal.Instance.ActiveComputer.ComputerID, GLBDateFormat, "rptStandard", bOnlyShow, lngPerioID, bShowFurc1525, bViseu, varIntMissingTeeth)
+            End If
+            ' Here LogOut is read before EraseConnection, the reverse of the print methods.
+            bLogOut = .LogOut
+            .EraseConnection()
+        End With
+        ' Any insert during Display sets bSaved through PerioComponent_PerioInserted before this
+        ' line reads it.
+        StartPerio = bSaved
+StartPerio_end:
+        Exit Function
+StartPerio_Error:
+        Call OPUS.UI.General.UserMessage.ShowError((Err.Number & " " & Err.Description & " Perio: StartPerio"))
+        Resume StartPerio_end
+
+    End Function
+
+
+
+
 End Class

@@ -1,128 +1,11 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of clsUOPeriodontal.vb; they wait for the forms/reports frmPeriodontal (issues 14, 15); members of left-out code EnumToothSystem, EraseConnection, GetCustomerInfo.
+' Left out: members moved unchanged out of clsUOPeriodontal.vb; they print through frmPeriodontal.PrintParod, which waits in frmPeriodontal.Waiting.vb (s7-k: Display and DisplayDeleted build again in clsUOPeriodontal.vb).
 
 Partial Class clsUOPeriodontal
-    ''' <summary>
-    ''' Same as Display, but opens the archive view that includes deleted records.
-    ''' </summary>
-    Public Sub DisplayDeleted(ByVal lngComputerID As Integer, ByVal strGLBDateFormat As String, ByVal strRptType As String, Optional ByVal bOnlyShow As Boolean = False, Optional ByVal lngPerioID As Integer = -1, Optional ByVal ShowFurc1525 As Boolean = True, Optional ByVal Viseu As Boolean = False, Optional ByVal varIntMissingTeeth As Object = 0)
 
-        'UPGRADE_WARNING: On Error GoTo change done Mer information: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="252EED00-CAE5-405F-B3C3-ED1C08B4A561"'
 
-        On Error GoTo ErrorHandler
 
-        If OPUS.Global.OpusGlobal.Instance().ActiveEmployee.ActorID < 1 Then
-            MsgBox(LoadResString("parod_326"), MsgBoxStyle.OkOnly)
-            Exit Sub
-        End If
-
-        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-
-        mbViseu = Viseu
-
-        mbShowFurc1525 = ShowFurc1525
-
-        If (Not IsNothing(varIntMissingTeeth) AndAlso varIntMissingTeeth <> 0) Then
-            varMissingTeeth = varIntMissingTeeth
-        End If
-
-        ' Stays True on this instance afterwards. Display does not set it back.
-        mbShowDeleted = True
-
-        mlngEmployeeID = OPUS.Global.OpusGlobal.Instance().ActiveEmployee.ELID
-        mlngCustomerID = OPUS.Global.OpusGlobal.Instance().ActiveCustomer.ActorID
-        mstrGLBDateFormat = strGLBDateFormat
-        mstrRptType = strRptType
-        mlngComputerID = lngComputerID
-        mopEnumToothSystem = OPUS.Global.OpusGlobal.Instance().ActiveEmployee.ToothSystem
-
-        mopEnumView = EnumView.opBarChart
-        mbOnlyShow = bOnlyShow
-        mlngPerioID = lngPerioID
-        objUOPeriodontal = Me
-
-        Dim frmPerio As New frmPeriodontal
-        frmPerio.Text = LoadResString("parod_201") & " < " & GetCustomerInfo & " > "
-
-        System.Windows.Forms.Cursor.Current = Cursors.Default
-        Me.ActionHandle(1) 'viewed
-        frmPerio.ShowDialog()
-        objUOPeriodontal = Nothing
-        Exit Sub
-ErrorHandler:
-        System.Windows.Forms.Cursor.Current = Cursors.Default
-        If Not mbDontShowUnloadMessage Then ClassError("clsUOPeriodontal", "DisplayDeleted", Err)
-        EraseConnection()
-        objUOPeriodontal = Nothing
-        Exit Sub
-
-    End Sub
-
-    ''' <summary>
-    ''' Opens the charting window modally for the active customer. This method takes the employee,
-    ''' customer and tooth system from the global active employee and customer, not from parameters.
-    ''' </summary>
-    Public Sub Display(ByVal lngComputerID As Integer, ByVal strGLBDateFormat As String, ByVal strRptType As String, Optional ByVal bOnlyShow As Boolean = False, Optional ByVal lngPerioID As Integer = -1, Optional ByVal ShowFurc1525 As Boolean = True, Optional ByVal Viseu As Boolean = False, Optional ByVal varIntMissingTeeth As Object = 0)
-
-        'UPGRADE_WARNING: On Error GoTo change done Mer information: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="252EED00-CAE5-405F-B3C3-ED1C08B4A561"'
-
-        On Error GoTo ErrorHandler
-
-        ' This guard checks the active employee's ActorID, while the print methods check the
-        ' customer ID instead.
-        If OPUS.Global.OpusGlobal.Instance().ActiveEmployee.ActorID < 1 Then
-            MsgBox(LoadResString("parod_326"), MsgBoxStyle.OkOnly)
-            Exit Sub
-        End If
-
-        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-
-        mbViseu = Viseu
-
-        mbShowFurc1525 = ShowFurc1525
-
-        mlngEmployeeID = OPUS.Global.OpusGlobal.Instance().ActiveEmployee.ELID
-        mlngCustomerID = OPUS.Global.OpusGlobal.Instance().ActiveCustomer.ActorID
-        mstrGLBDateFormat = strGLBDateFormat
-        mstrRptType = strRptType
-        mlngComputerID = lngComputerID
-        mopEnumToothSystem = OPUS.Global.OpusGlobal.Instance().ActiveEmployee.ToothSystem
-
-        mopEnumView = EnumView.opBarChart
-        mbOnlyShow = bOnlyShow
-        mlngPerioID = lngPerioID
-        ' Only Display resets varMissingTeeth to a single element before the optional override.
-        ' DisplayDeleted and the print methods keep the earlier value.
-        ReDim varMissingTeeth(0)
-        If (Not IsNothing(varIntMissingTeeth) AndAlso varIntMissingTeeth <> 0) Then
-            varMissingTeeth = varIntMissingTeeth
-        End If
-        objUOPeriodontal = Me
-
-        Dim frmPerio As New frmPeriodontal
-        frmPerio.Text = LoadResString("parod_201") & " < " & GetCustomerInfo & " > "
-        ' The wait cursor is dropped before the modal window opens. Otherwise it would stay while
-        ' the user works in the form.
-        System.Windows.Forms.Cursor.Current = Cursors.Default
-        ' The host hears "viewed" before the window appears, so the event fires even if the dialog
-        ' later fails.
-        Me.ActionHandle(1) 'viewed
-
-        ' Blocks until the user closes the form. The shared reference is cleared only after that.
-        frmPerio.ShowDialog()
-        objUOPeriodontal = Nothing
-        Exit Sub
-ErrorHandler:
-        System.Windows.Forms.Cursor.Current = Cursors.Default
-        ' With DontShowUnloadMessage set, errors are swallowed silently, but the connection is
-        ' still erased.
-        If Not mbDontShowUnloadMessage Then ClassError("clsUOPeriodontal", "Display", Err)
-        EraseConnection()
-        objUOPeriodontal = Nothing
-        Exit Sub
-
-    End Sub
 
     ''' <summary>
     ''' Prints the bar chart. The caller's lngPerioID is stored in mlngPerioID, and the form's
@@ -294,4 +177,5 @@ ErrorHandler:
         Exit Sub
 
     End Sub
+
 End Class

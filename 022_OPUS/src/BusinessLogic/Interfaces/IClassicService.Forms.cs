@@ -18,7 +18,6 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetOutstandingSurvey(bool isStartedFromElderix);
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
-        void OpenPeriodontal(bool deleted);
         System.Windows.Forms.Form GetCfgAccLinkForm();
         System.Windows.Forms.Form GetCfgDigitalNorradorForm();
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);

@@ -50,5 +50,7 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA130008();
         void PrintIA050620_09();
         System.Windows.Forms.Form GetSESubscriptionForm();
+        // s7-k: the periodontal chart (frmPeriodontal)
+        void OpenPeriodontal(bool deleted);
     }
 }
