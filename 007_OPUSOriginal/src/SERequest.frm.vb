@@ -71,10 +71,10 @@ Inherits OPUS.UI.General.frmBase
 
                                 Case 33, 71 To 76, 84 To 85, 89, 881 To 887
                                     Select Case strJaw
-                                        Case UI.JOURNAL1.GetJawText(UI.JOURNAL1.Jaw.UpperJaw)
+                                        Case JOURNAL1.GetJawText(JOURNAL1.Jaw.UpperJaw)
                                             txtTreatUJ.Text = txtTreatUJ.Text & " " & DataKonv.IkkeNull(RS.Fields("TakstID").Value)
 
-                                        Case UI.JOURNAL1.GetJawText(UI.JOURNAL1.Jaw.LowerJaw)
+                                        Case JOURNAL1.GetJawText(JOURNAL1.Jaw.LowerJaw)
                                             txtTreatLJ.Text = txtTreatLJ.Text & " " & DataKonv.IkkeNull(RS.Fields("TakstID").Value)
 
                                         Case ""

@@ -287,15 +287,6 @@ ErrorHandler:
         Audit.AdminAuditDB()
     End Sub
 
-    Sub OpenSERequest(ByVal frmParent As System.Windows.Forms.Form, Optional ByRef dontShowSave As Boolean = False, Optional ByRef lngRequestID As Integer = 0, Optional ByRef strJournalID As String = "") Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenSERequest
-        On Error GoTo ErrorHandler
-        StartPreRequest(dontShowSave, lngRequestID, strJournalID)
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-    End Sub
 
     ''' <summary>
     ''' Same routine as PrintIA050622_09. Only the insurance system differs: IS2010 instead of

@@ -323,4 +323,14 @@ ErrorHandler:
         Call Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
+    Sub OpenSERequest(ByVal frmParent As System.Windows.Forms.Form, Optional ByRef dontShowSave As Boolean = False, Optional ByRef lngRequestID As Integer = 0, Optional ByRef strJournalID As String = "") Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenSERequest
+        On Error GoTo ErrorHandler
+        StartPreRequest(dontShowSave, lngRequestID, strJournalID)
+        Exit Sub
+
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+    End Sub
+
 End Class

@@ -34,7 +34,7 @@ Partial Friend Class frmSERequest
                 ' Length 2 can only be "md" here, so the letter goes in the middle. For tooth 14
                 ' "md" becomes "mod", and for tooth 11 it becomes "mid".
                 If Len(strText) = 2 Then
-                    strText = Left(strText, 1) & strInlayS & Right(strText, 1)
+                    strText = Strings.Left(strText, 1) & strInlayS & Strings.Right(strText, 1)
                 Else
                     strText = strText & strInlayS
                 End If
@@ -168,9 +168,9 @@ Partial Friend Class frmSERequest
         ' The city is filled only when a postal code exists.
         If Trim(WkrPrint.PostNo) <> "" Then
             Dim strTmp As String
-            strTmp = Left(WkrPrint.PostNo, 5)
+            strTmp = Strings.Left(WkrPrint.PostNo, 5)
             ' Uses the first five characters, split 3 and 2, so "12345" is shown as "123 45".
-            lblProvZipCode.Text = Left(strTmp, 3) & " " & Right(strTmp, 2)
+            lblProvZipCode.Text = Strings.Left(strTmp, 3) & " " & Strings.Right(strTmp, 2)
             lblProvCity.Text = WkrPrint.PostAdr
         End If
 

@@ -670,4 +670,15 @@ ErrHandler:
         End If
 
     End Sub
+    Public Sub StartPreRequest(Optional DontShowSave As Boolean = False, Optional lngID As Integer = 0, Optional strID As String = "")
+
+        Dim FormPreRequest As New frmSERequest With {.lngID = lngID, _
+                                        .strID = strID, _
+                                        .DontShowSave = DontShowSave}
+
+        ' Modal; the call returns only after the form is closed.
+        FormPreRequest.ShowDialog()
+
+    End Sub
+
 End Module

@@ -64,7 +64,9 @@ namespace OPUS.UI.General
 		// new (s6-e): 007's frm_KjOrtTekster designer; likewise General.
 		Control = General,
 		// new (s7-E): 007's frmJrBehTid designer; likewise General.
-		TextBlankNull = General
+		TextBlankNull = General,
+		// new (s7-K): 007's frmSERequest designer pieces; likewise General.
+		Caries = General, Alfanumeric = General, RegularText = General, NumericTextBox = General
 	}
 
 	/// <summary>

@@ -775,6 +775,9 @@ namespace OPUS.Main
         Dental = Module_ExtendedStatistics,
         // 018's frmTVR2008List ties its submit buttons and claim-ID menu to TVR2008Message (and shows the
         // FK list only with its write right); no seed or upgrade step registers it: new.
-        TVR2008Message = 1421
+        TVR2008Message = 1421,
+        // 007's FK pre-assessment (frmSERequest) ties its buttons to fmSE; no seed or upgrade step registers it: new (s7-K;
+        // a number well clear of the last one, as other parts append here too).
+        fmSE = 1471
     }
 }

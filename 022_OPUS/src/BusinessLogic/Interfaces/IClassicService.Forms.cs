@@ -36,7 +36,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA050622();
         void PrintIA050622_09();
         void PrintIA050622_10();
-        void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
         void ExportDG();
         void OpenAuditAdminDB();

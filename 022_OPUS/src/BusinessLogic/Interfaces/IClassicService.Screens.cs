@@ -52,5 +52,7 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetSESubscriptionForm();
         // s7-k: the periodontal chart (frmPeriodontal)
         void OpenPeriodontal(bool deleted);
+        // s7-k: the FK pre-assessment (frmSERequest)
+        void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
     }
 }
