@@ -444,6 +444,7 @@ namespace OPUS.Main
             this.mnuDeletedPeriodonticsCharts.Name = "mnuDeletedPeriodonticsCharts";
             this.mnuDeletedPeriodonticsCharts.Size = new System.Drawing.Size(218, 22);
             this.mnuDeletedPeriodonticsCharts.Text = "Deleted periodontics charts";
+            this.mnuDeletedPeriodonticsCharts.Click += new System.EventHandler(this.mnuDeletedPeriodonticsCharts_Click);
             //
             // mnuTextRecord
             //

@@ -384,12 +384,6 @@ namespace OPUS.Main
             OpenWaitingList(false);
         }
 
-        // waits for: The name 'OpenPeriodontal' does not exist in the current context
-        private void mnuDeletedPeriodonticsCharts_Click(object sender, EventArgs e)
-        {
-            OpenPeriodontal(true);
-        }
-
         // waits for: The name 'OpenFKRecord' does not exist in the current context
         private void mnuFKRecord_Click(object sender, EventArgs e)
         {

@@ -889,6 +889,11 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
+
+        private void mnuDeletedPeriodonticsCharts_Click(object sender, EventArgs e)
+        {
+            OpenPeriodontal(true);
+        }
     }
 
 }

@@ -210,8 +210,6 @@ namespace OPUS.Main
             this.mnuNotes.Click += new System.EventHandler(this.mnuNotes_Click);
             // line 490
             this.mnuHealthDeclaration2.Click += new System.EventHandler(this.mnuHealthDeclaration2_Click);
-            // line 497
-            this.mnuDeletedPeriodonticsCharts.Click += new System.EventHandler(this.mnuDeletedPeriodonticsCharts_Click);
             // line 512
             this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
             // line 529

@@ -492,21 +492,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'OpenPeriodontal' and no accessible extension method 'OpenPeriodontal' accepting a first argument of type 'Service' could be found
-        private void OpenPeriodontal(bool deleted)
-        {
-            try
-            {
-                this.Refresh();
-
-                ClassicServiceObject.OpenPeriodontal(deleted);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmMunicipalityTypeSupport' could not be found
         private void OpenMunicipalityTypeSupport()
         {

@@ -649,6 +649,20 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void OpenPeriodontal(bool deleted)
+        {
+            try
+            {
+                this.Refresh();
+
+                ClassicServiceObject.OpenPeriodontal(deleted);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
     #endregion frmOPUS
 }
