@@ -64,4 +64,9 @@ Partial Public Class Journal
 
 
    
+
+	Private Sub cmdPerio_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPerio.Click
+        OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureStarted("Open periodontic chart", "cmdPerio_Click")
+		StartPerio(True, 0, Nothing, False, True, False, Nothing)
+	End Sub
 End Class

@@ -4966,12 +4966,6 @@ Partial Public Class Journal
 		End If
 	End Sub
 
-    ' From Journal.5.vb; waits for: 'StartPerio' is not declared. It may be inaccessible due to its protection level.
-	Private Sub cmdPerio_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPerio.Click
-        OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureStarted("Open periodontic chart", "cmdPerio_Click")
-		StartPerio(True, 0, Nothing, False, True, False, Nothing)
-	End Sub
-
     ' From Journal.7.vb; waits for: 'modDansk' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Hides journal line recordID and inserts a completed copy in one transaction, then may ask to
@@ -6957,12 +6951,6 @@ Partial Public Class Journal
         ' Unlike the calls above, RefTBID is not passed through IkkeNullTall. A Null value fails
         ' the conversion to the Integer parameter.
         OpenPerioEpicrisis(objJr.rs.Fields("RefTBID").Value)
-    End Sub
-
-    ' From Journal.frm.3.vb; waits for: 'StartPerio' is not declared. It may be inaccessible due to its protection level.
-    Private Sub OpenPerioEpicrisis(ByVal refTBID As Integer)
-        Dim immediateAnamnesis = False
-        StartPerio(True, refTBID, Nothing, immediateAnamnesis, True, False, Nothing)
     End Sub
 
     ' From Journal.frm.3.vb; waits for: 'CreateImplantPrintout' is not a member of 'DynamicPrintouts'.

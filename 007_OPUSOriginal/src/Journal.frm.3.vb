@@ -336,5 +336,10 @@ Partial Public Class Journal
 		mRediger_Click(eventSender, eventArgs)
 	End Sub
 
+
+    Private Sub OpenPerioEpicrisis(ByVal refTBID As Integer)
+        Dim immediateAnamnesis = False
+        StartPerio(True, refTBID, Nothing, immediateAnamnesis, True, False, Nothing)
+    End Sub
 End Class
 #End If
