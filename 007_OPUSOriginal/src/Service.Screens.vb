@@ -525,4 +525,31 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+    ''' <summary>
+    ''' Opens the periodontal chart only when a patient is selected. The deleted flag is passed
+    ''' through to StartPerio.
+    ''' </summary>
+    Sub OpenPeriodontal(ByVal deleted As Boolean) Implements BusinessLogic.Interfaces.IClassicService.OpenPeriodontal
+        On Error GoTo ErrorHandler
+
+        If Not CheckIfActorIsSelected(Data.Main.ActorType.cust) Then Exit Sub
+
+        StartPerio(True, 0, Nothing, deleted)
+        Exit Sub
+
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+    End Sub
+
+    Sub OpenSERequest(ByVal frmParent As System.Windows.Forms.Form, Optional ByRef dontShowSave As Boolean = False, Optional ByRef lngRequestID As Integer = 0, Optional ByRef strJournalID As String = "") Implements OPUS.BusinessLogic.Interfaces.IClassicService.OpenSERequest
+        On Error GoTo ErrorHandler
+        StartPreRequest(dontShowSave, lngRequestID, strJournalID)
+        Exit Sub
+
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+    End Sub
+
 End Class

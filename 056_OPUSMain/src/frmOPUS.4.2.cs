@@ -928,6 +928,11 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
+
+        private void mnuDeletedPeriodonticsCharts_Click(object sender, EventArgs e)
+        {
+            OpenPeriodontal(true);
+        }
     }
 
 }

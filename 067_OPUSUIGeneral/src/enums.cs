@@ -73,7 +73,9 @@ namespace OPUS.UI.General
 		// 007's frm_NAV0807 designer (s7-O); likewise General.
 		Plain = General,
 		// new (s7-h): 007's frmQueryAuditDB designer; likewise General.
-		OpusUniqueidentifier = General
+		OpusUniqueidentifier = General,
+		// new (s7-K): 007's frmSERequest designer pieces; likewise General.
+		Caries = General, Alfanumeric = General, RegularText = General, NumericTextBox = General
 	}
 
 	/// <summary>

@@ -781,6 +781,9 @@ namespace OPUS.Main
         // shows the protected-address box by PATIENTCUSTOMER: the patient entity (PATIENT) under another name.
         STATUS_AJOUR = 1431,
         Lab = Laboratory,
-        PATIENTCUSTOMER = PATIENT
+        PATIENTCUSTOMER = PATIENT,
+        // 007's FK pre-assessment (frmSERequest) ties its buttons to fmSE; no seed or upgrade step registers it: new (s7-K;
+        // a number well clear of the last one, as other parts append here too).
+        fmSE = 1471
     }
 }
