@@ -56,3 +56,17 @@ Partial Module Norsk
         Island = 6
     End Enum
 End Module
+
+' frm_TraumeU (PrintSkjema) and frm_TraumeD (PrintSkjema) compare OpusLang with these to print the birth field (s7-p): the
+' same language indexes under the names they use; the USA and "other" are among every other country (5).
+Friend Enum OpusLanguage As Short
+    Svenska = 2
+    Finland = 3
+    USA = 5
+End Enum
+
+Friend Enum LanguageCodes As Short
+    Danish = 0
+    Swedish = 2
+    Other = 5
+End Enum

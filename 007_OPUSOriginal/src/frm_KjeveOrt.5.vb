@@ -46,7 +46,7 @@ Partial Friend Class frm_KjeveOrt
 			' Strips the trailing separator left by the last habit. For example, "A, B, " becomes
 			' "A, B" when the free text is empty. With no habits and no free text the line ends in
 			' ": ", which this test leaves alone.
-			If Right(Setning, 2) = ", " Then Setning = Left(Setning, Len(Setning) - 2)
+			If Strings.Right(Setning, 2) = ", " Then Setning = Strings.Left(Setning, Len(Setning) - 2)
 			Tekst = Tekst & Setning & vbNewLine
 			If FK Then
 				i = 1

@@ -475,7 +475,7 @@ Error_Renamed:
 
         ' The entry is logged as a printout with no table or record IDs. The patient is identified
         ' only through GLBPID and the text.
-        MainOpus.Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, Opus.clsAudit.AuditTable.NoTable, 0, 0, Opus.clsAudit.AuditType.PrintOut, Opus.clsAudit.AuditEvent.PrintTraumaTreatmentChart, Opus.clsAudit.AuditSeverity.Low, "Print TraumaTreatment PatientID " & UpgradeSupport.GLBPID, False)
+        MainOpus.Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, clsAudit.AuditTable.NoTable, 0, 0, clsAudit.AuditType.PrintOut, clsAudit.AuditEvent.PrintTraumaTreatmentChart, clsAudit.AuditSeverity.Low, "Print TraumaTreatment PatientID " & UpgradeSupport.GLBPID, False)
     End Sub
 
 End Class

@@ -1,26 +1,10 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of modKjOrt.vb; they wait for the form frm_KjeveOrt (issue 14) and for PasVelgRS, a Sub where PrintTilbakeMeld/PrintKasus take its value (re-checked s6-e: PrintBehAvtale, PrintJournalList and the three list prints compile and stand in modKjOrt.vb again).
+' Left out: members moved unchanged out of modKjOrt.vb; they wait for PasVelgRS, a Sub where PrintTilbakeMeld/PrintKasus take its value (re-checked s6-e: PrintBehAvtale, PrintJournalList and the three list prints compile and stand in modKjOrt.vb again; s7-p: StartKjeveOrt too, with the form frm_KjeveOrt).
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.Kassa
 
 Partial Module modKjOrt
-    Public Sub StartKjeveOrt(ByRef kode As Short, ByRef Flipp As Short)
-
-        Try
-            Dim fKjeveOrt As frm_KjeveOrt = New frm_KjeveOrt
-            fKjeveOrt.kode = kode
-            fKjeveOrt.oID = Flipp
-            fKjeveOrt.ShowDialog()
-            ' Runs whenever the dialog closes, whether or not anything was saved.
-            JOURNAL1.GLBJrOppdatert = True
-            OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
-        Catch ex As Exception
-            OPUS.UI.General.UserMessage.ShowError(ex.ToString())
-        End Try
-
-
-    End Sub
     Public Sub PrintTilbakeMeld(ByRef sID As Integer, sStr As String)
 
         Dim lR As rptKjOrtTilbakemeld

@@ -974,4 +974,20 @@ ERR_Renamed:
 
     End Sub
 
+    Public Sub StartKjeveOrt(ByRef kode As Short, ByRef Flipp As Short)
+
+        Try
+            Dim fKjeveOrt As frm_KjeveOrt = New frm_KjeveOrt
+            fKjeveOrt.kode = kode
+            fKjeveOrt.oID = Flipp
+            fKjeveOrt.ShowDialog()
+            ' Runs whenever the dialog closes, whether or not anything was saved.
+            JOURNAL1.GLBJrOppdatert = True
+            OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
+        Catch ex As Exception
+            OPUS.UI.General.UserMessage.ShowError(ex.ToString())
+        End Try
+
+
+    End Sub
 End Module

@@ -66,7 +66,11 @@ namespace OPUS.UI.General
 		// new (s7-E): 007's frmJrBehTid designer; likewise General.
 		TextBlankNull = General,
 		// 007's Utestående designer (s7-c); likewise General.
-		NotEditable = General
+		NotEditable = General,
+		// new (s7-p): 007's frm_TraumeU, frm_TraumeD and frm_KjeveOrt designers; likewise General.
+		Chars = General, IntField1 = General, LongNumber = General, NoType = General, STRING_CONTROL = General, StringNotNull = General,
+		Tekst = General, TextArea = General, TextFieldDefaultFrom = General, _Number = General, fcDescription = General, strType = General,
+		uFreeText = General
 	}
 
 	/// <summary>
@@ -229,7 +233,10 @@ namespace OPUS.UI.General
 		// 007's frmRptTHD previews its statistics grids with PreviewLocal (the PrintPreview type) and prints the summary grid
 		// with Smart, as a plain report chosen without asking (Standard, as Automatic).
 		PreviewLocal = PrintPreview,
-		Smart = Standard
+		Smart = Standard,
+		// 007's trauma charts (frm_TraumeU's rptTraumeU, frm_TraumeD's form) and frm_KjeveOrt's case print pass these: a plain
+		// report, the Standard profile.
+		Traume = Standard, Normal = Standard, ptReport = Standard
 	}
 
 	/// <summary>

@@ -565,12 +565,12 @@ namespace OPUS.Main
         // its single right, Yes.
         ToolbarButton = Yes,
         // 007's frmRptTHD asks Page1 of Statistics and PasswordConfiguration (its child-2011 and lag-by-clinic tabs): a page's
-        // single right, Yes,
+        // single right, Yes (every bit of the short is taken).
         // 055's UIScheduler.DeleteBooking asks DELETE (beside WRITE) of bookings: the Delete right.
         DELETE = Delete,
         // 007's frmPaymentView ties its settings button to EndreBrukerinstillinger ("change user settings") of the user
         // entity (Bruker): the right to modify, under its Norwegian name (as Endre).
-        EndreBrukerinstillinger = Modify (every bit of the short is taken).
+        EndreBrukerinstillinger = Modify,
         Page1 = Yes
     }
 

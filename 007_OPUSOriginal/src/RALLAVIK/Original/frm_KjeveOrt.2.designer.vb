@@ -1,7 +1,7 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Friend Class frm_KjeveOrt
-	Inherits RALLAVIK.UI.General.frmBase
+	Inherits OPUS.UI.General.frmBase
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart2()
 		Me.Frame15.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -24,7 +24,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.ErrorProvider.SetAllowEmpty(Me._txtKlinisk1_0, True)
 		Me._txtKlinisk1_0.BackColor = System.Drawing.SystemColors.Window
 		Me._txtKlinisk1_0.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me._txtKlinisk1_0, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._txtKlinisk1_0, OPUS.UI.General.FieldType.TextArea)
 		Me._txtKlinisk1_0.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._txtKlinisk1_0.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtKlinisk1.SetIndex(Me._txtKlinisk1_0, CType(0, Short))
@@ -64,7 +64,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.ErrorProvider.SetAllowEmpty(Me._txtKlinisk1_1, True)
 		Me._txtKlinisk1_1.BackColor = System.Drawing.SystemColors.Window
 		Me._txtKlinisk1_1.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me._txtKlinisk1_1, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._txtKlinisk1_1, OPUS.UI.General.FieldType.TextArea)
 		Me._txtKlinisk1_1.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._txtKlinisk1_1.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtKlinisk1.SetIndex(Me._txtKlinisk1_1, CType(1, Short))
@@ -131,7 +131,7 @@ Partial Friend Class frm_KjeveOrt
 		Me._cboDato_2.BackColor = System.Drawing.SystemColors.Window
 		Me._cboDato_2.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cboDato_2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me._cboDato_2, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._cboDato_2, OPUS.UI.General.FieldType.TextArea)
 		Me._cboDato_2.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboDato_2.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboDato.SetIndex(Me._cboDato_2, CType(2, Short))
@@ -229,7 +229,7 @@ Partial Friend Class frm_KjeveOrt
 		Me._cboKlinisk_Plass_5.BackColor = System.Drawing.SystemColors.Window
 		Me._cboKlinisk_Plass_5.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cboKlinisk_Plass_5.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_5, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_5, OPUS.UI.General.FieldType.TextArea)
 		Me._cboKlinisk_Plass_5.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboKlinisk_Plass_5.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Plass.SetIndex(Me._cboKlinisk_Plass_5, CType(5, Short))
@@ -245,7 +245,7 @@ Partial Friend Class frm_KjeveOrt
 		Me._cboKlinisk_Plass_4.BackColor = System.Drawing.SystemColors.Window
 		Me._cboKlinisk_Plass_4.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cboKlinisk_Plass_4.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_4, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_4, OPUS.UI.General.FieldType.TextArea)
 		Me._cboKlinisk_Plass_4.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboKlinisk_Plass_4.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Plass.SetIndex(Me._cboKlinisk_Plass_4, CType(4, Short))
@@ -261,7 +261,7 @@ Partial Friend Class frm_KjeveOrt
 		Me._cboKlinisk_Plass_3.BackColor = System.Drawing.SystemColors.Window
 		Me._cboKlinisk_Plass_3.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cboKlinisk_Plass_3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_3, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_3, OPUS.UI.General.FieldType.TextArea)
 		Me._cboKlinisk_Plass_3.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboKlinisk_Plass_3.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Plass.SetIndex(Me._cboKlinisk_Plass_3, CType(3, Short))
@@ -277,7 +277,7 @@ Partial Friend Class frm_KjeveOrt
 		Me._cboKlinisk_Plass_2.BackColor = System.Drawing.SystemColors.Window
 		Me._cboKlinisk_Plass_2.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cboKlinisk_Plass_2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_2, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_2, OPUS.UI.General.FieldType.TextArea)
 		Me._cboKlinisk_Plass_2.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboKlinisk_Plass_2.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Plass.SetIndex(Me._cboKlinisk_Plass_2, CType(2, Short))
@@ -293,7 +293,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.ErrorProvider.SetAllowEmpty(Me.txtKlinisk_KryssSaks, True)
 		Me.txtKlinisk_KryssSaks.BackColor = System.Drawing.SystemColors.Window
 		Me.txtKlinisk_KryssSaks.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me.txtKlinisk_KryssSaks, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me.txtKlinisk_KryssSaks, OPUS.UI.General.FieldType.TextArea)
 		Me.txtKlinisk_KryssSaks.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.txtKlinisk_KryssSaks.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtKlinisk_KryssSaks.Location = New System.Drawing.Point(336, 100)
@@ -308,7 +308,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.ErrorProvider.SetAllowEmpty(Me._txtKlinisk_0, True)
 		Me._txtKlinisk_0.BackColor = System.Drawing.SystemColors.Window
 		Me._txtKlinisk_0.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_0, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_0, OPUS.UI.General.FieldType.TextArea)
 		Me._txtKlinisk_0.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._txtKlinisk_0.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtKlinisk.SetIndex(Me._txtKlinisk_0, CType(0, Short))
@@ -324,7 +324,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.ErrorProvider.SetAllowEmpty(Me._txtKlinisk_1, True)
 		Me._txtKlinisk_1.BackColor = System.Drawing.SystemColors.Window
 		Me._txtKlinisk_1.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_1, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_1, OPUS.UI.General.FieldType.TextArea)
 		Me._txtKlinisk_1.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._txtKlinisk_1.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtKlinisk.SetIndex(Me._txtKlinisk_1, CType(1, Short))
@@ -340,7 +340,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.ErrorProvider.SetAllowEmpty(Me._txtKlinisk_2, True)
 		Me._txtKlinisk_2.BackColor = System.Drawing.SystemColors.Window
 		Me._txtKlinisk_2.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_2, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_2, OPUS.UI.General.FieldType.TextArea)
 		Me._txtKlinisk_2.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._txtKlinisk_2.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtKlinisk.SetIndex(Me._txtKlinisk_2, CType(2, Short))
@@ -356,7 +356,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.ErrorProvider.SetAllowEmpty(Me._txtKlinisk_3, True)
 		Me._txtKlinisk_3.BackColor = System.Drawing.SystemColors.Window
 		Me._txtKlinisk_3.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_3, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_3, OPUS.UI.General.FieldType.TextArea)
 		Me._txtKlinisk_3.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._txtKlinisk_3.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtKlinisk.SetIndex(Me._txtKlinisk_3, CType(3, Short))
@@ -372,7 +372,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.ErrorProvider.SetAllowEmpty(Me._txtKlinisk_4, True)
 		Me._txtKlinisk_4.BackColor = System.Drawing.SystemColors.Window
 		Me._txtKlinisk_4.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_4, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_4, OPUS.UI.General.FieldType.TextArea)
 		Me._txtKlinisk_4.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._txtKlinisk_4.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtKlinisk.SetIndex(Me._txtKlinisk_4, CType(4, Short))
@@ -388,7 +388,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.ErrorProvider.SetAllowEmpty(Me._txtKlinisk_5, True)
 		Me._txtKlinisk_5.BackColor = System.Drawing.SystemColors.Window
 		Me._txtKlinisk_5.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_5, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._txtKlinisk_5, OPUS.UI.General.FieldType.TextArea)
 		Me._txtKlinisk_5.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._txtKlinisk_5.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtKlinisk.SetIndex(Me._txtKlinisk_5, CType(5, Short))
@@ -404,7 +404,7 @@ Partial Friend Class frm_KjeveOrt
 		Me._cboKlinisk_Overbitt_0.BackColor = System.Drawing.SystemColors.Window
 		Me._cboKlinisk_Overbitt_0.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cboKlinisk_Overbitt_0.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Overbitt_0, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Overbitt_0, OPUS.UI.General.FieldType.TextArea)
 		Me._cboKlinisk_Overbitt_0.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboKlinisk_Overbitt_0.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Overbitt.SetIndex(Me._cboKlinisk_Overbitt_0, CType(0, Short))
@@ -420,7 +420,7 @@ Partial Friend Class frm_KjeveOrt
 		Me._cboKlinisk_Overbitt_1.BackColor = System.Drawing.SystemColors.Window
 		Me._cboKlinisk_Overbitt_1.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cboKlinisk_Overbitt_1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Overbitt_1, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Overbitt_1, OPUS.UI.General.FieldType.TextArea)
 		Me._cboKlinisk_Overbitt_1.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboKlinisk_Overbitt_1.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Overbitt.SetIndex(Me._cboKlinisk_Overbitt_1, CType(1, Short))
@@ -436,7 +436,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.cboKlinisk_KryssSaks.BackColor = System.Drawing.SystemColors.Window
 		Me.cboKlinisk_KryssSaks.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cboKlinisk_KryssSaks.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me.cboKlinisk_KryssSaks, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me.cboKlinisk_KryssSaks, OPUS.UI.General.FieldType.TextArea)
 		Me.cboKlinisk_KryssSaks.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cboKlinisk_KryssSaks.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_KryssSaks.IntegralHeight = False
@@ -451,7 +451,7 @@ Partial Friend Class frm_KjeveOrt
 		Me._cboKlinisk_Plass_0.BackColor = System.Drawing.SystemColors.Window
 		Me._cboKlinisk_Plass_0.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cboKlinisk_Plass_0.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_0, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_0, OPUS.UI.General.FieldType.TextArea)
 		Me._cboKlinisk_Plass_0.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboKlinisk_Plass_0.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Plass.SetIndex(Me._cboKlinisk_Plass_0, CType(0, Short))
@@ -467,7 +467,7 @@ Partial Friend Class frm_KjeveOrt
 		Me._cboKlinisk_Plass_1.BackColor = System.Drawing.SystemColors.Window
 		Me._cboKlinisk_Plass_1.Cursor = System.Windows.Forms.Cursors.Default
 		Me._cboKlinisk_Plass_1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_1, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me._cboKlinisk_Plass_1, OPUS.UI.General.FieldType.TextArea)
 		Me._cboKlinisk_Plass_1.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me._cboKlinisk_Plass_1.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Plass.SetIndex(Me._cboKlinisk_Plass_1, CType(1, Short))
@@ -483,7 +483,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.cboKlinisk_Leppe.BackColor = System.Drawing.SystemColors.Window
 		Me.cboKlinisk_Leppe.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cboKlinisk_Leppe.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me.cboKlinisk_Leppe, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me.cboKlinisk_Leppe, OPUS.UI.General.FieldType.TextArea)
 		Me.cboKlinisk_Leppe.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cboKlinisk_Leppe.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Leppe.IntegralHeight = False
@@ -498,7 +498,7 @@ Partial Friend Class frm_KjeveOrt
 		Me.cboKlinisk_Puste.BackColor = System.Drawing.SystemColors.Window
 		Me.cboKlinisk_Puste.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cboKlinisk_Puste.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.ErrorProvider.SetFieldType(Me.cboKlinisk_Puste, RALLAVIK.UI.General.FieldType.TextArea)
+		Me.ErrorProvider.SetFieldType(Me.cboKlinisk_Puste, OPUS.UI.General.FieldType.TextArea)
 		Me.cboKlinisk_Puste.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cboKlinisk_Puste.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.cboKlinisk_Puste.IntegralHeight = False

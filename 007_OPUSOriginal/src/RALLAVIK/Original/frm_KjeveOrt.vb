@@ -4,9 +4,9 @@ Option Explicit On
 Imports OPUS.Original
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Friend Class frm_KjeveOrt
-	Inherits RALLAVIK.UI.General.frmBase
+	Inherits OPUS.UI.General.frmBase
 	
 	
 	''' <summary>
