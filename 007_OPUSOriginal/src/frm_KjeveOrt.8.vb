@@ -346,10 +346,109 @@ Partial Friend Class frm_KjeveOrt
 	End Sub
 
 
+	Private Sub LoadFacadXML()
+		Try
+			Dim xmlFileName As String = CallFacadAppToGenerateXML()
+
+			' The helper must finish reading the file before it is deleted on the next line. After
+			' that the data exists only in the helper's DataSet.
+			fcHelper = New OPUS.BusinessLogic.Helpers.FacadHelper(xmlFileName)
+			fcHelper.TryToDelete(xmlFileName)
+
+			' This is set as soon as the file has loaded, even if CheckFacadErrors then blocks
+			' binding. It stays False only when generating or reading the file throws.
+			_facadLoaded = True
+
+			If CheckFacadErrors() Then
+				DataBindCboAndTxtToFacad()
+			End If
+
+		Catch ex As Exception
+			VisErr(Me, ex, "Unable to Load XML from Facad Plugin. " + "frm_KjeveOrt.LoadFacadXML()")
+		End Try
+	End Sub
 
 
+	''' <summary>
+	''' Call this only once per helper. A second call would add the same columns and bindings again,
+	''' which throws and is reported through VisErr.
+	''' </summary>
+	Private Sub DataBindCboAndTxtToFacad()
+
+		Try
+			If fcHelper.facadDS.Tables.Contains("Case") Then
+				' This is a computed display column, e.g. name "A" and time "1" give "A - 1".
+				fcHelper.facadDS.Tables("Case").Columns.Add("DisplayMemberValue")
+				For Each casesRow As System.Data.DataRow In fcHelper.facadDS.Tables("Case").Rows
+					Dim FullCaseName = casesRow("name") + " - " + casesRow("time")
+					casesRow("DisplayMemberValue") = FullCaseName
+				Next
+
+				With cboFacadTracings
+					' Binding a table with rows raises SelectedIndexChanged, so the first tracing
+					' is loaded here. Any exception from that handler lands in this Try.
+					.DataSource = fcHelper.facadDS.Tables("Case")     ' Choose from Data Bind the Table
+					.DisplayMember = "DisplayMemberValue"     ' Choose field to display
+					' ValueMember is set, but the tracing handler looks rows up by position, which
+					' relies on the combo keeping the table's row order.
+					.ValueMember = "case_id"        'Choose ID to be ref.
+				End With
+			End If
+
+			If fcHelper.facadDS.Tables.Contains("patient") Then
+				fcHelper.facadDS.Tables("patient").Columns.Add("fullname")
+				For Each patientsRow As System.Data.DataRow In fcHelper.facadDS.Tables("patient").Rows
+					Dim patientname = patientsRow("name") + " " + patientsRow("familyname")
+					patientsRow("fullname") = patientname
+				Next
+
+				' These bindings show the DataSet's current patient row, which is the first one
+				' unless the position is moved.
+				txtFacadPatientID.DataBindings.Add("Text", fcHelper.facadDS, "patient.id")
+				txtFacadPatientName.DataBindings.Add("Text", fcHelper.facadDS, "patient.fullname")
+			End If
 
 
+		Catch ex As Exception
+			VisErr(Me, ex, "Unable to retrieve and bind data from facade XML. " + "frm_KjeveOrt.DataBindCboAndTxtToFacad()")
+		End Try
+	End Sub
+
+
+	Private Sub cboFacadTracings_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFacadTracings.SelectedIndexChanged
+		grdViewFacad.Columns.Clear()
+		grdViewFacad.AutoGenerateColumns = False
+		grdViewFacad.ColumnHeadersVisible = True
+		Dim table As New DataTable
+
+		' The combo position is passed, not case_id. It must match the row order in the helper's
+		' data.
+		table = fcHelper.GetTracing(cboFacadTracings.SelectedIndex)
+
+		grdViewFacad.DataSource = table
+		grdViewFacad.OpusCreateColumn("name", "Ceph Name")
+		grdViewFacad.OpusCreateColumn("value", "Value")
+		grdViewFacad.OpusCreateColumn("value_plan", "Planned")
+		grdViewFacad.OpusCreateColumn("norm", "Norm")
+		grdViewFacad.OpusCreateColumn("unit", "Unit")
+		grdViewFacad.OpusCreateColumn("dev", "Dev")
+		grdViewFacad.OpusCreateColumn("dev_plan", "Dev P")
+		grdViewFacad.Columns("unit").Width = 42
+		grdViewFacad.Columns("name").Width = 120
+
+
+		Dim table2 As New DataTable
+		table2 = fcHelper.GetAnalysis(cboFacadTracings.SelectedIndex)
+
+		' Expects at least one analysis row with a "comment" column. Otherwise the exception goes
+		' to the caller, or to the binding's Try when raised from there.
+		txtFacadAnalysis.Text = table2.Rows(0).Item("comment").ToString()
+
+		' When a tracing has no image data, the picture box keeps whatever image was shown before.
+		If (fcHelper.GetDecodedImDataFromXML(cboFacadTracings.SelectedIndex).Length <> 0) Then
+			picBoxFacadImage.Image = Image.FromStream((fcHelper.GetDecodedImDataFromXML(cboFacadTracings.SelectedIndex)))
+		End If
+	End Sub
 
 	Private Function CallFacadAppToGenerateXML() As String
 		Dim plugLogID As String = ""

@@ -111,6 +111,10 @@ Partial Friend Class frm_KjeveOrt
 	''' </summary>
 	Private bLoading As Boolean
     ''' <summary>
+    ''' Nothing until assigned; any call through it before then throws NullReferenceException.
+    ''' </summary>
+    Private fcHelper As FacadHelper
+    ''' <summary>
     ''' Starts False, so a new form object begins with nothing recorded as loaded here.
     ''' </summary>
     Private _facadLoaded As Boolean

@@ -6,6 +6,31 @@ Namespace Global.OPUS.Original
 Partial Class frm_KjeveOrt
     Inherits OPUS.UI.General.frmBase
 
+    ''' <summary>
+    ''' Reads only the first row of the scan tool's error report, so the report must hold at least
+    ''' one row. Returns True only when error_msg is exactly "Ok"; any other text, including an
+    ''' empty one, counts as an error.
+    ''' </summary>
+    Private Function CheckFacadErrors() As Boolean
+        Dim lResult As Boolean = False
+        ' Declared as Object, so Rows and Item are resolved at run time and a wrong shape fails
+        ' only when the code runs.
+        Dim lError As Object
+
+        lError = fcHelper.CheckForErrors()
+
+        ' Both boxes are filled before the check, so the report is on screen whether or not it
+        ' passes.
+        txtPatientFound.Text = lError.Rows(0).Item("patient_found").ToString
+        txtErrorMessage.Text = lError.Rows(0).Item("error_msg").ToString
+        If txtErrorMessage.Text = "Ok" Then
+            lResult = True
+        Else
+            lResult = False
+        End If
+
+        Return lResult
+    End Function
 
     ''' <summary>
     ''' Checks Contains first, so calling this again for a page already removed does nothing.
@@ -14,7 +39,46 @@ Partial Class frm_KjeveOrt
         If ssTab.TabPages.Contains(tp) Then ssTab.TabPages.Remove(tp)
     End Sub
 
+    Private Sub ssTab_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ssTab.SelectedIndexChanged
 
+        ' Control.Contains looks only at current child controls. Once the scan page has been
+        ' removed, this whole block is skipped and the Save2 and New buttons keep their state.
+        If ssTab.Contains(_ssTab_TabPage8) Then
+            ' Tabs are matched by Name. Another page with the same name would also disable saving.
+            If ssTab.SelectedTab.Name = _ssTab_TabPage8.Name Then
+                cmdSave2.Enabled = False
+                cmdNew.Enabled = False
+            Else
+                cmdSave2.Enabled = True
+                cmdNew.Enabled = True
+            End If
+
+
+            ' Loads only while _facadLoaded is False. The flag starts False, so the first visit to
+            ' the tab triggers a load.
+            If ssTab.SelectedTab.Name = _ssTab_TabPage8.Name And _facadLoaded = False Then
+                LoadFacadXML()
+            End If
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' An empty command for this link entry means the scan tool isn't installed. The removal uses
+    ''' index 8, so it relies on the scan page still sitting at index 8 when this runs.
+    ''' </summary>
+    Private Sub ActivateFacadIfInstalled()
+        If String.IsNullOrEmpty(modDigitalNorrador.GlbXRayLink(19).Cmd) Then
+            HideTabPage(ssTab.TabPages(8))
+        Else
+            ' Loads the data before selecting the tab, so the data is ready when the page first
+            ' shows.
+            LoadFacadXML()
+            ' Setting SelectedIndex raises SelectedIndexChanged when the index changes, and that
+            ' handler turns off Save2 and New for this tab.
+            ssTab.SelectedIndex = 8
+        End If
+    End Sub
 
     ''' <summary>
     ''' Most buttons are tied to the PASIENT_VIS entity at WRITE level. Nothing takes effect until
