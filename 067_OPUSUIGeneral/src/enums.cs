@@ -75,7 +75,11 @@ namespace OPUS.UI.General
 		// new (s7-h): 007's frmQueryAuditDB designer; likewise General.
 		OpusUniqueidentifier = General,
 		// new (s7-K): 007's frmSERequest designer pieces; likewise General.
-		Caries = General, Alfanumeric = General, RegularText = General, NumericTextBox = General
+		Caries = General, Alfanumeric = General, RegularText = General, NumericTextBox = General,
+		// new (s7-p): 007's frm_TraumeU, frm_TraumeD and frm_KjeveOrt designers; likewise General.
+		Chars = General, IntField1 = General, LongNumber = General, NoType = General, STRING_CONTROL = General, StringNotNull = General,
+		TextArea = General, TextFieldDefaultFrom = General, _Number = General, fcDescription = General, strType = General,
+		uFreeText = General
 	}
 
 	/// <summary>
@@ -245,7 +249,10 @@ namespace OPUS.UI.General
 		// 055's SchedulerUI prints the day, the view and the patients from-to as plain reports with it: the Standard profile.
 		PrintAll = Standard,
 		// 007's frmUtskriftFakturor prints its invoice list (rptPrintListInvoices) with it: the List type.
-		ReportPrintList = List
+		ReportPrintList = List,
+		// 007's trauma charts (frm_TraumeU's rptTraumeU, frm_TraumeD's form) and frm_KjeveOrt's case print pass these: a plain
+		// report, the Standard profile.
+		Traume = Standard, Normal = Standard, ptReport = Standard
 	}
 
 	/// <summary>

@@ -784,6 +784,9 @@ namespace OPUS.Main
         PATIENTCUSTOMER = PATIENT,
         // 007's FK pre-assessment (frmSERequest) ties its buttons to fmSE; no seed or upgrade step registers it: new (s7-K;
         // a number well clear of the last one, as other parts append here too).
-        fmSE = 1471
+        fmSE = 1471,
+        // 007's frm_KjeveOrt ties its buttons to PASIENT_VIS ("show patient"): the patient entity (PATIENT) under its
+        // Norwegian name.
+        PASIENT_VIS = PATIENT
     }
 }

@@ -1,35 +1,10 @@
 Imports OPUS.Original
-Imports RALLAVIK.BusinessLogic.Helpers
+Imports OPUS.BusinessLogic.Helpers
 
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Class frm_KjeveOrt
-    Inherits RALLAVIK.UI.General.frmBase
-
-    Public WithEvents cmdSave2 As UI.General.RallavikButton
-    Public WithEvents cmdNew As UI.General.RallavikButton
-    Public WithEvents cmdSave As UI.General.RallavikButton
-    Public WithEvents cmdClose As UI.General.RallavikButton
-    Public WithEvents cmdPrintKasus As UI.General.RallavikButton
-    Public WithEvents cmdOverfor2 As UI.General.RallavikButton
-    Public WithEvents cmdKasus_TLTekster As UI.General.RallavikButton
-    Public WithEvents cmdKasus_TilbakemeldF As UI.General.RallavikButton
-    Public WithEvents cmdKasus_Tilbakemeld As UI.General.RallavikButton
-    Public WithEvents cmdKasus_Tekster As UI.General.RallavikButton
-    Public WithEvents cmdOverfor As UI.General.RallavikButton
-    Public WithEvents cmdKasus_Standard As UI.General.RallavikButton
-    Public WithEvents cmdKasus_Analyse As UI.General.RallavikButton
-    Public WithEvents cmdKlinisk1_HentTekst As UI.General.RallavikButton
-    Public WithEvents cmdKlinisk_Tekster As UI.General.RallavikButton
-    Public WithEvents cmdModell_HentKlinisk As UI.General.RallavikButton
-    Public WithEvents cmdModell_Tekster As UI.General.RallavikButton
-    Public WithEvents cmdRontgen_Tekster As UI.General.RallavikButton
-    Friend WithEvents _ssTab_TabPage8 As System.Windows.Forms.TabPage
-    Friend WithEvents txtErrorMessage As UI.General.RallavikTextBox
-    Friend WithEvents txtPatientFound As UI.General.RallavikTextBox
-
-    Private fcHelper As FacadHelper
-    Private _facadLoaded As Boolean
+    Inherits OPUS.UI.General.frmBase
 
     ''' <summary>
     ''' Reads only the first row of the scan tool's error report, so the report must hold at least
