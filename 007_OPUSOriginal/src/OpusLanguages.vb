@@ -63,6 +63,8 @@ Friend Enum OpusLanguage As Short
     Svenska = 2
     Finland = 3
     USA = 5
+    ' Journal's SV3 menus (Journal.frm.4.vb) compare OpusLang with Finnish: Finland's index under that name.
+    Finnish = Finland
 End Enum
 
 Friend Enum LanguageCodes As Short
