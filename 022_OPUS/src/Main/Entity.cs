@@ -775,6 +775,10 @@ namespace OPUS.Main
         Dental = Module_ExtendedStatistics,
         // 018's frmTVR2008List ties its submit buttons and claim-ID menu to TVR2008Message (and shows the
         // FK list only with its write right); no seed or upgrade step registers it: new.
-        TVR2008Message = 1421
+        TVR2008Message = 1421,
+        // 007's Journal.SettKnapper shows the eQulan button with read access to TVR2008 and the deviation menu with read
+        // access to PatientOverview; no seed or upgrade step registers either: new.
+        TVR2008 = 1422,
+        PatientOverview = 1423
     }
 }

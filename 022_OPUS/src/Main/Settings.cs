@@ -501,6 +501,9 @@ namespace OPUS.Main
         ExtraSurfaces = SimpleMolars,
         Perio = ShowPerio,
         CreateToothAutomatically = CreateTooths,
+        // 007's Journal.CreateTeeth adds the stock teeth without asking when this is set: frmOpJour's "create teeth
+        // automatically" (CreateTooths) under another name.
+        AutoAddStockCoveredTeeth = CreateTooths,
         SoskenModeration = SoskenModerasjon,
         XrayWarning = AlertXray,
         XrayWeeks = AlertXrayNumberOfWeeks,
