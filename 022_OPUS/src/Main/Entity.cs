@@ -787,6 +787,10 @@ namespace OPUS.Main
         fmSE = 1471,
         // 007's frm_KjeveOrt ties its buttons to PASIENT_VIS ("show patient"): the patient entity (PATIENT) under its
         // Norwegian name.
-        PASIENT_VIS = PATIENT
+        PASIENT_VIS = PATIENT,
+        // 007's Journal.SettKnapper shows the eQulan button with read access to TVR2008 and the deviation menu with read
+        // access to PatientOverview; no seed or upgrade step registers either: new.
+        TVR2008 = 1422,
+        PatientOverview = 1423
     }
 }
