@@ -342,6 +342,133 @@ ErrorHandler:
         Me.mUndoExport.Text = ProjectResources.FAKTBET_mUndoExport
 	End Sub
 
+    Private Sub OpenPaymentPlan()
+        Dim lngRowIndex As Integer
+        Dim strVl As String
+        Dim strAmount As String
 
+        Try
+            Dim objBetAvt As New BetAvt
+            Dim enmTypeOfContact As frmSplitAmount.EnumSplitCategory
+            Dim blnCostumerIsEducation As Boolean
+            Dim intPID As Integer
+
+            ' if no selected row does'nt split amount
+            If DV.CurrentCell Is Nothing Then
+                OPUS.UI.General.UserMessage.ShowWarning(Me, LoadResString(4419))
+                ' "Du må markere en fordring i bildet?")
+                Exit Sub
+            End If
+
+            ' if the invoice amount is zero invoice can not be splitted
+            If IsInvoicePaid() Then
+                Exit Sub
+            End If
+
+            'set the row index
+            lngRowIndex = DV.CurrentCell.RowIndex
+
+            blnCostumerIsEducation = False
+            ' Only language 2 checks the contact type. Contact types 1 and 2 end the routine
+            ' without a message.
+            Select Case OpusLang
+                Case 2
+                    'You can't create a payment agreement for educational contact
+                    intPID = DV.Rows(lngRowIndex).Cells(16).Value
+                    enmTypeOfContact = IsTypeOfContact(intPID)
+                    If enmTypeOfContact = 1 Or enmTypeOfContact = 2 Then
+                        blnCostumerIsEducation = True
+                    End If
+            End Select
+
+            If blnCostumerIsEducation = False Then
+                If DV.Rows(lngRowIndex).Cells(2).Value.ToString <> "" Then
+                    If DV.Rows(lngRowIndex).Cells(3).Value.ToString <> "" Then
+                        ' CInt on non-numeric text in column 3 raises, and the error is reported
+                        ' through the Catch.
+                        If CInt(DV.Rows(lngRowIndex).Cells(3).Value) <= 0 Then
+                            OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(8607))
+                            Exit Sub
+                        Else
+                            strVl = DV.Rows(lngRowIndex).Cells(2).Value.ToString
+                            strAmount = DV.Rows(lngRowIndex).Cells(8).Value.ToString
+                        End If
+                        ' Rows whose column 2 text starts with "B" are refused with a warning.
+                        If Not Strings.Left(DV.Rows(lngRowIndex).Cells(2).Value.ToString, 1) = "B" Then
+
+                            If OPUS.UI.General.UserMessage.ShowWarningQuestion(Me, LoadResString(4416) & " " & strVl & ", " & GetCurrencyString(TypeOfCoin.OpusCurrencyPound) & " " & _
+                                                                                     strAmount & "?") = System.Windows.Forms.DialogResult.Yes Then
+
+                                objBetAvt.ID = DV.Rows(lngRowIndex).Cells(11).Value
+                                ' PubOK is cleared before the dialog so only a success from this
+                                ' dialog triggers the reload, and it is cleared again afterwards.
+                                PubOK = 0
+                                objBetAvt.ShowDialog()
+                                'UPGRADE_NOTE: Object objBetAvt may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
+                                objBetAvt = Nothing
+                                If MainOpus.PubOK Then
+                                    PubOK = 0
+                                    JOURNAL1.GLBJrOppdatert = 0
+                                    lngRowIndex = DV.FirstDisplayedScrollingRowIndex
+                                    HentData()
+
+                                    If DV.Rows.Count > 0 Then
+                                        DV.FirstDisplayedScrollingRowIndex = lngRowIndex
+                                    End If
+                                End If
+                            End If
+                        Else
+                            OPUS.UI.General.UserMessage.ShowWarning(Me, LoadResString(4417))
+                            'Du kan ikke lage betalingsavtaler for fakturaer med følge-faktura i bildet!
+                        End If
+                    Else
+                        OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4418))
+                        'Posten har ” Hele Kr:” og kan derfor ikke deles opp i Pf.
+                    End If
+                Else
+                    OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4418))
+                    'Posten mangler verdi.
+                End If
+            End If
+        Catch ex As Exception
+            VisErr(Me, ex, "InngGiro2.BetAvtPB_Click")
+        End Try
+    End Sub
+
+    Private Sub BetAvtPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        OpenPaymentPlan()
+    End Sub
+
+    Private Sub TapPB_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+        Dim intID As Integer
+        Dim lngRow As Integer
+        Dim strDel As String = ""
+
+
+        If DV.CurrentCell Is Nothing Then
+            Exit Sub
+        End If
+
+        If DV.CurrentCell.RowIndex > -1 And Control.ModifierKeys = Keys.Control Then
+            lngRow = DV.CurrentCell.RowIndex
+
+            ' Holding Ctrl while pressing the loss button deletes the selected Betaling row once
+            ' the typed answer matches the literal here. Any other answer does nothing.
+            If InputBox(LoadResString(4443) & vbCrLf & vbCrLf & LoadResString(4444)) = "42" Then
+                strDel = DV.Rows(lngRow).Cells(11).Value.ToString
+                Dim lngDelID As Long
+                ' Only a value that parses as Long is put into the SQL text. If parsing fails
+                ' nothing is deleted, but the grid still reloads.
+                If Long.TryParse(strDel, lngDelID) Then
+                    sqlExecute("Delete from betaling where ID = " & lngDelID, intID, True)
+                End If
+                lngRow = DV.FirstDisplayedScrollingRowIndex
+                HentData()
+                If DV.Rows.Count > 0 Then
+                    DV.FirstDisplayedScrollingRowIndex = lngRow
+                End If
+            End If
+        End If
+    End Sub
 
 End Class

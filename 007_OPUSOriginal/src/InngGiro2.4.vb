@@ -270,4 +270,46 @@ Partial Class InngGiro2
             Return False
         End If
     End Function
+
+    Private Sub mEndreRest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim lngBeltID As Long = DV.Rows(Row).Cells.Item(11).Value.ToString
+        Dim lngNo As Long, curRestBel As Double, newRest As Double, strUserInput As String
+        Dim rs As ADODB.Recordset
+
+        Try
+
+            rs = New ADODB.Recordset
+            rs.Open("Select * From Betaling Where ID=" & lngBeltID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+            If Not rs.EOF Then
+                strUserInput = InputBox(ProjectResources.FAKTBET_ChangeRemainingAmountOnInvoice & vbLf & vbLf & _
+                                        ProjectResources.str4092 & vbLf & vbLf & _
+                                        ProjectResources.str2487 & Val(rs.Fields("ID").Value) * 3)
+
+                ' The code changes daily: the prompt shows ID * 3, and the user must enter ID * 3
+                ' * today's date as an OLE Automation day number. For ID 100 and day number 45000
+                ' that is 300 * 45000 = 13500000. The row ID must also be above zero.
+                If strUserInput = Val(rs.Fields("ID").Value) * 3 * DateValue(VB6.Format(Now, "Short Date")).ToOADate AndAlso lngBeltID > 0 Then
+
+                    lngNo = BNum(rs.Fields("No").Value)
+                    curRestBel = BNum(rs.Fields("RestBel").Value)
+                    newRest = InputBox(String.Format(ProjectResources.FAKTBET_SetNewRemainingAmount, lngNo), ProjectResources.FAKTBET_ChangeRemainingAmount)
+                    ' The remainder is written only when it differs from the stored one, and the
+                    ' grid is reloaded only then.
+                    If IsNumeric(newRest) AndAlso curRestBel <> newRest Then
+                        rs.Fields("RestBel").Value = newRest
+                        rs.Update()
+                        HentData()
+                    End If
+                    rs.Close()
+                End If
+
+            End If
+
+        Catch ex As Exception
+            VisErr("FaktBet, Endre restbeløp")
+            HandleError(ex)
+        End Try
+    End Sub
+
 End Class

@@ -211,4 +211,64 @@ Partial Friend Class InngGiro2
         Next
     End Sub
 
+    Private Function GetBusinessInActiveOrganisation() As String
+        Dim businessIDList As List(Of Integer) = InvoiceExport.GetExportingBlids(pubEID)
+        If businessIDList.Count < 1 Then
+            ' The -1 keeps the returned list from being empty.
+            businessIDList.Add(-1)
+            UserMessage.ShowWarning(Me, ProjectResources.strWarningNoActiveOrganisation)
+        End If
+        Return businessIDList.ToStringArray
+    End Function
+
+    Private Function GetEnterpriseOrBusinessSettings() As DataTable
+        ' Read access to the rollback entity selects the enterprise settings over the active
+        ' business's settings.
+        If OPUS.Global.OpusGlobal.Instance().App.Permission.HasAccess(OPUS.Main.Entity.Økonomi_Fakturering_Fakturaer_Rollbacks, OPUS.Main.Permission.Lese) Then
+            Return InvoiceExport.GetEnterpriseSettings(pubEID)
+        Else
+            Return InvoiceExport.GetBusinessSettings(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID)
+        End If
+    End Function
+
+    Private Sub ActiveOrganisationOpt_CheckedChanged(sender As Object, e As EventArgs)
+        ' sender is late-bound here, so it must expose Checked.
+        If sender.Checked Then
+            BetAvtPB.Enabled = False
+            ' Super users keep these two buttons enabled.
+            If Not MainOpus.GlbSuperBin Then
+                TapPB.Enabled = False
+                PurringPB.Enabled = False
+            End If
+            If GlbExportInvoicePerOrganisationLicense Then
+                ' Export needs change access on a connected enterprise, or administer access.
+                If (OPUS.Global.OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Endre) And OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser) Or OPUS.Global.OpusGlobal.Instance().Permission.HasAccess(OPUS.Main.Entity.Fakturaer_Åpne_Regninger, OPUS.Main.Permission.Administrere) Then
+                    cmdExport.Enabled = True
+                Else
+                    cmdExport.Enabled = False
+                End If
+                Me.ApplyPermissions()
+            End If
+            ' Loaded keeps this from reloading the grid while the form is still being set up.
+            If Loaded Then HentData()
+        End If
+        ' This runs last and on both checked and unchecked, so it can turn off the export button
+        ' enabled above.
+        DisableSveaFinansExport()
+    End Sub
+
+    Private Function GetInvoiceExportFormat() As OPUS.BusinessLogic.Enums.ExportFormatEnum
+        ' Only the first settings row is used; an empty table throws here.
+        Return GetEnterpriseOrBusinessSettings.Rows(0).Item("ExportFileType")
+    End Function
+
+    Private Sub tabPaymentStatus_SelectedIndexChanged(sender As Object, e As EventArgs)
+        ' The grid is a single control moved between tabs; adding it to the new tab's controls
+        ' takes it off the old tab. The grid is then reloaded for that tab's status.
+        If Not tabPaymentStatus.SelectedTab.Contains(DV) Then
+            tabPaymentStatus.SelectedTab.Controls.Add(DV)
+            HentData()
+        End If
+    End Sub
+
 End Class

@@ -242,4 +242,171 @@ Partial Friend Class InngGiro2
 		objReminders = Nothing
 	End Sub
 
+    Private Sub AllePasOpt_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+        If eventSender.Checked Then
+            BetAvtPB.Enabled = False
+            If Loaded Then HentData()
+        End If
+
+        ' This runs on both check and uncheck.
+        DisableSveaFinansExport()
+    End Sub
+
+    Private Sub DenneBehOpt_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If eventSender.Checked Then
+
+            ' Only registering payments is allowed when all patients are listed for this clinic.
+            If DenneBehOpt.Checked And AllePasOpt.Checked Then
+                'only registration of payment in this case
+                BetAvtPB.Enabled = False
+            Else
+                If OpusLang = 4 Then
+                    BetAvtPB.Enabled = WkrPrint.UseOCR
+                Else
+                    BetAvtPB.Enabled = True
+                End If
+            End If
+            If OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.AdministerInvoice, OPUS.Main.Permission.ListAndPreview) Then
+                TapPB.Enabled = True
+            Else
+                TapPB.Enabled = False
+            End If
+            If OpusLang = 4 Then
+                PurringPB.Enabled = WkrPrint.UseOCR
+            Else
+                PurringPB.Enabled = True
+            End If
+            If GlbExportInvoicePerBusinessLicense Or GlbExportInvoicePerOrganisationLicense Then
+                If (OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.GrantedAll) And OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser) Or OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.SpecialAccess) Then
+                    cmdExport.Enabled = True
+                Else
+                    cmdExport.Enabled = False
+                End If
+                ' The export button state is set first so the base permission pass works from the
+                ' current toolbar.
+                MyBase.ApplyPermissions() ' at this stage we have certain toolbar options visible, compute and activate
+            End If
+            If Loaded Then HentData()
+        End If
+
+        DisableSveaFinansExport()
+    End Sub
+
+    Private Sub InngGiro2_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Translate()
+        InitializeTabPages()
+        cmdExport.Enabled = False
+        EnableHistoryButton()
+
+        rdioBtnActiveOrganisation.Visible = False ' only enabled for nationwide active business
+        If GlbExportInvoicePerBusinessLicense Or GlbExportInvoicePerOrganisationLicense Then
+            If (OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.GrantedAll) And OPUS.Global.OPUSPermission.IsActiveBusinessConnectedToActiveUser) Or OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.SpecialAccess) Then
+                cmdExport.Enabled = True
+            End If
+            If GlbExportInvoicePerOrganisationLicense Then
+                rdioBtnActiveOrganisation.Visible = True
+            End If
+        End If
+
+        ' Loaded is only set just before HentData. Setting cboClinic and the radios earlier fires
+        ' change events that must not reload the data.
+        Me.SetBounds(0, 0, 900, 600)
+
+        IniDV()
+
+        ' Without access to past treatment and to invoices, the treatment-related columns, tab 6
+        ' and the invoice-scope radios are hidden.
+        If Not OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ViewPastTreatment, OPUS.Main.Permission.ListAndPreview) And Not OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ViewInvoices, OPUS.Main.Permission.ListAndPreview) Then
+            Column7.Visible = False
+            Column11.Visible = False
+            tabPaymentStatus.Controls.Remove(tabStatus6)
+            rdioBtnAllInvoicesOpt.Visible = False
+            rdioBtnPatientInvoicesOpt.Visible = False
+        End If
+
+        'Avd mod
+        If OpusGlobal.Instance.App.Permission.HasAccess(OPUS.Main.Entity.InvoiceExternal, OPUS.Main.Permission.ListAndPreview) Or CType(OpusGlobal.Instance.ActiveBusinessHandler, OPUS.Global.BusinessHandlerBase).Permission.HasAccess(OPUS.Main.Entity.ExportInvoiceToExcel, OPUS.Main.Permission.ListAndPreview) Then
+            ' The form is widened and Print/Close moved to make room for the Excel button.
+            Me.ClientSize = New System.Drawing.Size(870, 507)
+            cmdPrint.Location = New Point(680, 0)
+            LukkPB.Location = New Point(704, 0)
+            cmdExcel.Enabled = True
+            cmdExcel.Visible = True
+        Else
+            cmdExcel.Enabled = False
+            cmdExcel.Visible = False
+        End If
+        cmdPrint.Visible = True
+        If GlbUseOCR Then cmdSearch0.Visible = True
+
+		' In Germany, payment plan, reference search and reminders depend on the worker's OCR
+		' setting. This means IniWorker must run first.
+		If OpusLang = 4 Then
+			WkrPrint.IniWorker(pubWID, pubCID)
+			BetAvtPB.Enabled = WkrPrint.UseOCR
+			cmdSearch0.Enabled = WkrPrint.UseOCR
+			PurringPB.Enabled = WkrPrint.UseOCR
+		End If
+
+		If GlbSuperBin Then
+			cboClinic.Visible = True
+            FillCboClinic(cboClinic, False, True, False, True)
+            SetcboClinic(cboClinic)
+            ' The clinic selector is only changeable when pubCID is 585265. Otherwise it stays
+            ' fixed on the clinic chosen by SetcboClinic.
+            If (pubCID <> 585265) Then
+                cboClinic.Enabled = False
+            Else
+                cboClinic.SelectedIndex = 0
+            End If
+            ' At 96 DPI (15 twips per pixel) this is about 47 px panel height, with the combo at
+            ' 22 px top and 96 px left.
+            TopPanel.Height = VB6.TwipsToPixelsY(710)
+            cboClinic.Top = VB6.TwipsToPixelsY(325)
+            cboClinic.Left = VB6.TwipsToPixelsX(1440)
+        End If
+
+		bCancel = False
+		Loaded = True
+		HentData()
+
+        ' This is set after the first load, so selecting "all clinics" requires the special access
+        ' for deleted or inactive objects.
+        AlleBehOpt.Enabled = OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ViewDeletedOrInactiveObject, OPUS.Main.Permission.SpecialAccess)
+	End Sub
+
+    Private Sub cboClinic_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If Loaded Then HentData()
+    End Sub
+
+    Private Sub RefreshDentalForms(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+        HentData()
+    End Sub
+
+    ''' <summary>
+    ''' RemoveHandler is also done in Closing. Removing a handler that is no longer attached does
+    ''' nothing.
+    ''' </summary>
+    Private Sub InngGiro2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+        RemoveHandler OPUS.Global.OpusGlobal.Instance.RefreshDentalForms, AddressOf RefreshDentalForms
+        OPUS.Global.OpusGlobal.Instance.ElderixMinimizeOpusToTaskBar(IsStartedFromElderix)
+    End Sub
+
+    Private Sub InngGiro2_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+        Dim Cancel As Short = CShort(eventArgs.Cancel)
+
+        ' Kvitt deregistrer events koblet til OpusGlobal
+        RemoveHandler OPUS.Global.OpusGlobal.Instance.RefreshDentalForms, AddressOf RefreshDentalForms
+
+        If GiroRs IsNot Nothing Then
+            If GiroRs.State Then GiroRs.Close()
+            GiroRs = Nothing
+        End If
+
+        ' Other open dental forms are told to refresh because payments may have changed here.
+        OPUS.Global.OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
+
+        eventArgs.Cancel = Cancel
+    End Sub
+
 End Class

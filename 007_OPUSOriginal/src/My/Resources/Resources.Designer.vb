@@ -1278,5 +1278,14 @@ Namespace My.Resources
                 Return ResourceManager.GetString("rpt_CreditInoivce_Text", resourceCulture)
             End Get
         End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to frmAutoRead_KIDID (InngGiro2.IniDV's reference column heading in Denmark).
+        '''</summary>
+        Friend ReadOnly Property frmAutoRead_KIDID() As String
+            Get
+                Return ResourceManager.GetString("frmAutoRead_KIDID", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

@@ -34,5 +34,29 @@ namespace OPUS.BusinessLogic.Controllers
         {
             return _accessor.GetExportetBatchFileFormat(invoiceId);
         }
+
+        /// <summary>
+        /// The business licences of the enterprise's businesses (007 InngGiro2: the active organisation's invoices).
+        /// </summary>
+        public System.Collections.Generic.List<int> GetExportingBlids(int enterpriseID)
+        {
+            return _accessor.GetExportingBlids(enterpriseID);
+        }
+
+        /// <summary>
+        /// The business's settings row (007 InngGiro2's export format).
+        /// </summary>
+        public DataTable GetBusinessSettings(int busID)
+        {
+            return _accessor.GetBusinessSettings(busID);
+        }
+
+        /// <summary>
+        /// The enterprise's settings row (007 InngGiro2's export format under the rollback permission).
+        /// </summary>
+        public DataTable GetEnterpriseSettings(int entID)
+        {
+            return _accessor.GetEnterpriseSettings(entID);
+        }
     }
 }
