@@ -312,4 +312,125 @@ Partial Class InngGiro2
         End Try
     End Sub
 
+    Sub mEndreForfall_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim lngID As Integer
+        Dim Rs As ADODB.Recordset, dtmOld As Date
+        Dim dtmNyNestePurring As Date
+        Dim strTekst As String
+
+        strTekst = ""
+        ' The array is rebuilt with upper bound Rows.Count, and only the slot for the clicked row
+        ' is filled. Earlier contents are discarded.
+        ReDim FaktRIDArr(DV.Rows.Count)
+        FaktRIDArr(Row) = DV.Rows(Row).Cells.Item(15).Value
+
+        ' Changes are allowed only when pubCID equals the row's RID in column 15, or equals the
+        ' one fixed value in the condition.
+        If pubCID = CInt(DV.Rows(Row).Cells.Item(15).Value) Or pubCID = 585265 Then
+            dtmForFall = DV.Rows(Row).Cells.Item(12).Value
+            bCancel = False
+            lngID = DV.Rows(Row).Cells.Item(11).Value
+
+            Rs = New ADODB.Recordset
+
+            Rs.Open("SELECT * FROM Betaling WHERE ID = " & lngID, _
+                    AdoCon, _
+                    ADODB.CursorTypeEnum.adOpenStatic, _
+                    ADODB.LockTypeEnum.adLockOptimistic)
+
+            If Not Rs.EOF Then
+                ' Due dates cannot be changed at reminder status 3 or 4; only a warning is shown.
+                If Rs.Fields("PurreStatus").Value = 3 Then
+                    UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus3"))
+                ElseIf Rs.Fields("PurreStatus").Value = 4 Then
+                    UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus4"))
+                Else
+                    ' The dialog returns its result through dtmForFall and bCancel on this form,
+                    ' which are reached through frmInngGiro2. Nothing is saved unless bCancel is
+                    ' still False afterwards.
+                    With Balanse.DefInstance
+                        .frmInngGiro2 = Me
+
+                        .LoadType = 5
+
+                        .dtmDate = dtmForFall
+                        .ShowDialog()
+                    End With
+
+                    If Not bCancel Then
+                        dtmOld = Rs.Fields("Forfall").Value
+
+                        Rs.Fields("Forfall").Value = dtmForFall
+
+                        ' Update NestePurring
+                        If DataKonv.IkkeNullTall(Rs.Fields("PurreStatus").Value) = 0 Then
+
+                            dtmNyNestePurring = DateAdd(Microsoft.VisualBasic.DateInterval.Day, objWkr.DgForfallTilPurr1, CDate(Rs.Fields("Forfall").Value))
+
+                            Rs.Fields("NestePurring").Value = dtmNyNestePurring
+
+                        ElseIf Rs.Fields("PurreStatus").Value = 1 Then
+
+                            dtmNyNestePurring = DateAdd(Microsoft.VisualBasic.DateInterval.Day, _
+                                                        objWkr.DgForfallTilPurr1 + _
+                                                        objWkr.DgPurr1TilPurr2 + _
+                                                        objWkr.DaysReminder, _
+                                                        CDate(Rs.Fields("Forfall").Value))
+
+                            Rs.Fields("NestePurring").Value = dtmNyNestePurring
+
+                        ElseIf Rs.Fields("PurreStatus").Value = 2 Then
+
+                            ' Status 2 adds two fixed 14-day spans around the two configured
+                            ' spans. With 14 and 10 configured, that is Forfall + 14 + 14 + 10 +
+                            ' 14 = Forfall + 52.
+                            dtmNyNestePurring = DateAdd(Microsoft.VisualBasic.DateInterval.Day, _
+                                                         14 + objWkr.DgForfallTilPurr1 + _
+                                                         objWkr.DgPurr1TilPurr2 + _
+                                                         14, _
+                                                         CDate(Rs.Fields("Forfall").Value))
+
+                            Rs.Fields("NestePurring").Value = dtmNyNestePurring
+
+                        End If
+
+                        ' The record is saved before the journal line. The journal text records
+                        ' the old and new due dates.
+                        Rs.Update()
+
+                        strTekst = LoadResString(4446) & " " & LoadResString(3651) & " " & _
+                                   dtmOld & " " & LoadResString(3652) & " " & _
+                                   dtmForFall & " , " & LoadResString(4423) & " " & _
+                                   DV.Rows(Row).Cells(2).Value.ToString
+
+                        NewLineInJournal(Row, lngID, strTekst)
+
+                        ' HentData reloads the grid, so the scroll position is kept and restored.
+                        ' It is restored only when rows exist, because an empty grid cannot take a
+                        ' first displayed row.
+                        Dim scrollLineIndex As Integer = DV.FirstDisplayedScrollingRowIndex
+                        HentData()
+                        If DV.Rows.Count > 0 Then
+                            DV.FirstDisplayedScrollingRowIndex = scrollLineIndex
+                        End If
+
+                    End If
+
+                End If
+
+            End If
+
+            Rs.Close()
+            Rs = Nothing
+
+        Else
+            UserMessage.ShowWarning(Me, LoadResString(4447))
+        End If
+
+    End Sub
+
+    Sub mEndreForfall_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        mEndreForfall_Click(eventSender, eventArgs)
+    End Sub
+
 End Class

@@ -206,6 +206,8 @@ Partial Class InngGiro2
         AddHandler Me.mInnfriFakturaPurre.Popup, AddressOf mInnfriFakturaPurre_Popup
         AddHandler Me.mInnfriFakturaPurre.Click, AddressOf mInnfriFakturaPurre_Click
         AddHandler Me.mEndreRest.Click, AddressOf mEndreRest_Click
+        AddHandler Me.mEndreForfall.Popup, AddressOf mEndreForfall_Popup
+        AddHandler Me.mEndreForfall.Click, AddressOf mEndreForfall_Click
     End Sub
 #End Region
 End Class
