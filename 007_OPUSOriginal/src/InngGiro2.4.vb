@@ -270,4 +270,167 @@ Partial Class InngGiro2
             Return False
         End If
     End Function
+
+    Private Sub mEndreRest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim lngBeltID As Long = DV.Rows(Row).Cells.Item(11).Value.ToString
+        Dim lngNo As Long, curRestBel As Double, newRest As Double, strUserInput As String
+        Dim rs As ADODB.Recordset
+
+        Try
+
+            rs = New ADODB.Recordset
+            rs.Open("Select * From Betaling Where ID=" & lngBeltID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+            If Not rs.EOF Then
+                strUserInput = InputBox(ProjectResources.FAKTBET_ChangeRemainingAmountOnInvoice & vbLf & vbLf & _
+                                        ProjectResources.str4092 & vbLf & vbLf & _
+                                        ProjectResources.str2487 & Val(rs.Fields("ID").Value) * 3)
+
+                ' The code changes daily: the prompt shows ID * 3, and the user must enter ID * 3
+                ' * today's date as an OLE Automation day number. For ID 100 and day number 45000
+                ' that is 300 * 45000 = 13500000. The row ID must also be above zero.
+                If strUserInput = Val(rs.Fields("ID").Value) * 3 * DateValue(VB6.Format(Now, "Short Date")).ToOADate AndAlso lngBeltID > 0 Then
+
+                    lngNo = BNum(rs.Fields("No").Value)
+                    curRestBel = BNum(rs.Fields("RestBel").Value)
+                    newRest = InputBox(String.Format(ProjectResources.FAKTBET_SetNewRemainingAmount, lngNo), ProjectResources.FAKTBET_ChangeRemainingAmount)
+                    ' The remainder is written only when it differs from the stored one, and the
+                    ' grid is reloaded only then.
+                    If IsNumeric(newRest) AndAlso curRestBel <> newRest Then
+                        rs.Fields("RestBel").Value = newRest
+                        rs.Update()
+                        HentData()
+                    End If
+                    rs.Close()
+                End If
+
+            End If
+
+        Catch ex As Exception
+            VisErr("FaktBet, Endre restbeløp")
+            HandleError(ex)
+        End Try
+    End Sub
+
+    Sub mEndreForfall_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim lngID As Integer
+        Dim Rs As ADODB.Recordset, dtmOld As Date
+        Dim dtmNyNestePurring As Date
+        Dim strTekst As String
+
+        strTekst = ""
+        ' The array is rebuilt with upper bound Rows.Count, and only the slot for the clicked row
+        ' is filled. Earlier contents are discarded.
+        ReDim FaktRIDArr(DV.Rows.Count)
+        FaktRIDArr(Row) = DV.Rows(Row).Cells.Item(15).Value
+
+        ' Changes are allowed only when pubCID equals the row's RID in column 15, or equals the
+        ' one fixed value in the condition.
+        If pubCID = CInt(DV.Rows(Row).Cells.Item(15).Value) Or pubCID = 585265 Then
+            dtmForFall = DV.Rows(Row).Cells.Item(12).Value
+            bCancel = False
+            lngID = DV.Rows(Row).Cells.Item(11).Value
+
+            Rs = New ADODB.Recordset
+
+            Rs.Open("SELECT * FROM Betaling WHERE ID = " & lngID, _
+                    AdoCon, _
+                    ADODB.CursorTypeEnum.adOpenStatic, _
+                    ADODB.LockTypeEnum.adLockOptimistic)
+
+            If Not Rs.EOF Then
+                ' Due dates cannot be changed at reminder status 3 or 4; only a warning is shown.
+                If Rs.Fields("PurreStatus").Value = 3 Then
+                    UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus3"))
+                ElseIf Rs.Fields("PurreStatus").Value = 4 Then
+                    UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus4"))
+                Else
+                    ' The dialog returns its result through dtmForFall and bCancel on this form,
+                    ' which are reached through frmInngGiro2. Nothing is saved unless bCancel is
+                    ' still False afterwards.
+                    With Balanse.DefInstance
+                        .frmInngGiro2 = Me
+
+                        .LoadType = 5
+
+                        .dtmDate = dtmForFall
+                        .ShowDialog()
+                    End With
+
+                    If Not bCancel Then
+                        dtmOld = Rs.Fields("Forfall").Value
+
+                        Rs.Fields("Forfall").Value = dtmForFall
+
+                        ' Update NestePurring
+                        If DataKonv.IkkeNullTall(Rs.Fields("PurreStatus").Value) = 0 Then
+
+                            dtmNyNestePurring = DateAdd(Microsoft.VisualBasic.DateInterval.Day, objWkr.DgForfallTilPurr1, CDate(Rs.Fields("Forfall").Value))
+
+                            Rs.Fields("NestePurring").Value = dtmNyNestePurring
+
+                        ElseIf Rs.Fields("PurreStatus").Value = 1 Then
+
+                            dtmNyNestePurring = DateAdd(Microsoft.VisualBasic.DateInterval.Day, _
+                                                        objWkr.DgForfallTilPurr1 + _
+                                                        objWkr.DgPurr1TilPurr2 + _
+                                                        objWkr.DaysReminder, _
+                                                        CDate(Rs.Fields("Forfall").Value))
+
+                            Rs.Fields("NestePurring").Value = dtmNyNestePurring
+
+                        ElseIf Rs.Fields("PurreStatus").Value = 2 Then
+
+                            ' Status 2 adds two fixed 14-day spans around the two configured
+                            ' spans. With 14 and 10 configured, that is Forfall + 14 + 14 + 10 +
+                            ' 14 = Forfall + 52.
+                            dtmNyNestePurring = DateAdd(Microsoft.VisualBasic.DateInterval.Day, _
+                                                         14 + objWkr.DgForfallTilPurr1 + _
+                                                         objWkr.DgPurr1TilPurr2 + _
+                                                         14, _
+                                                         CDate(Rs.Fields("Forfall").Value))
+
+                            Rs.Fields("NestePurring").Value = dtmNyNestePurring
+
+                        End If
+
+                        ' The record is saved before the journal line. The journal text records
+                        ' the old and new due dates.
+                        Rs.Update()
+
+                        strTekst = LoadResString(4446) & " " & LoadResString(3651) & " " & _
+                                   dtmOld & " " & LoadResString(3652) & " " & _
+                                   dtmForFall & " , " & LoadResString(4423) & " " & _
+                                   DV.Rows(Row).Cells(2).Value.ToString
+
+                        NewLineInJournal(Row, lngID, strTekst)
+
+                        ' HentData reloads the grid, so the scroll position is kept and restored.
+                        ' It is restored only when rows exist, because an empty grid cannot take a
+                        ' first displayed row.
+                        Dim scrollLineIndex As Integer = DV.FirstDisplayedScrollingRowIndex
+                        HentData()
+                        If DV.Rows.Count > 0 Then
+                            DV.FirstDisplayedScrollingRowIndex = scrollLineIndex
+                        End If
+
+                    End If
+
+                End If
+
+            End If
+
+            Rs.Close()
+            Rs = Nothing
+
+        Else
+            UserMessage.ShowWarning(Me, LoadResString(4447))
+        End If
+
+    End Sub
+
+    Sub mEndreForfall_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        mEndreForfall_Click(eventSender, eventArgs)
+    End Sub
+
 End Class
