@@ -11,24 +11,6 @@ Partial Friend Class frm_KjOrtBehAvtale
 	Public WithEvents cmdOK As OPUS.UI.General.OpusButton
 	Public WithEvents cmdClose As OPUS.UI.General.OpusButton
 	
-	Private Sub cmdPrintTexts_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrintTexts.Click
-		Dim f As New frmChoosePrintingText
-		f.ShowDialog()
-		' The dialog hands its choice back through kjoStr and kjoStr2; both are cleared afterwards
-		' so a later call does not reuse them.
-		If Len(kjoStr)> 0 Then
-			strHead = kjoStr
-		Else 
-			strHead = ""
-		End If
-		If Len(kjoStr2)> 0 Then
-			strBottom = kjoStr2
-		Else 
-			strBottom = ""
-		End If
-		kjoStr = ""
-		kjoStr2 = ""
-	End Sub
 	
 	Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
 		Dim bNewSituation As Boolean

@@ -178,7 +178,7 @@ Partial Friend Class frm_KjOrtBehAvtale
                         Dim iday As Short
                         iday = Me.MndForfDatoT.Text
                         Dim iDay2 As Short
-                        iDay2 = Day(Me.cboFDato.Value)
+                        iDay2 = DateAndTime.Day(Me.cboFDato.Value)
                         RenteFDag = DataKonv.MakeDate(CStr(Year(RenteFDag)), CStr(Month(RenteFDag)), MndForfDatoT.Text)
                     End If
                     ' Start balance comes from the instalments actually paid so far. Int drops the

@@ -69,7 +69,9 @@ namespace OPUS.UI.General
 		NotEditable = General,
 		// new (s7-b): 007's HenvNy and frmEpicrisis designers; likewise General. String_Renamed (frmExaminationRpt's
 		// designer) is String under its VB upgrade name.
-		que01 = General, Tekst = General, String_Renamed = String
+		que01 = General, Tekst = General, String_Renamed = String,
+		// new (s7-r): 007's frmDKDiagnostic designer; FT_STRING is String under another name, DBField likewise General.
+		FT_STRING = String, DBField = General
 	}
 
 	/// <summary>
@@ -235,7 +237,12 @@ namespace OPUS.UI.General
 		// 007's frmRptTHD previews its statistics grids with PreviewLocal (the PrintPreview type) and prints the summary grid
 		// with Smart, as a plain report chosen without asking (Standard, as Automatic).
 		PreviewLocal = PrintPreview,
-		Smart = Standard
+		Smart = Standard,
+		// 007's frm_KjOrtBehAvtale previews its specification (rptKjOrtSpes) with OpusReportPreview (the PrintPreview
+		// type) and prints the agreement's calculation with AVTALE_TIMEBEHANDLER, the agreement's profile (Laser), as
+		// modKjOrt.PrintBehAvtale prints the agreement.
+		OpusReportPreview = PrintPreview,
+		AVTALE_TIMEBEHANDLER = Laser
 	}
 
 	/// <summary>

@@ -148,6 +148,9 @@ namespace OPUS.General
           throw new ArgumentOutOfRangeException();
       }
     }
+    // new (s7-r): 007's frm_KjOrtBehAvtale reads and writes a computer setting of the group under these names: the indexer's.
+    public Setting SettingArray(ComputerSettings computerSetting) { return this[computerSetting]; }
+    public Setting SettingObject(ComputerSettings computerSetting) { return this[computerSetting]; }
     public Setting this[ParodSettings parodSetting]
     {
       get 

@@ -775,6 +775,8 @@ namespace OPUS.Main
         Dental = Module_ExtendedStatistics,
         // 018's frmTVR2008List ties its submit buttons and claim-ID menu to TVR2008Message (and shows the
         // FK list only with its write right); no seed or upgrade step registers it: new.
-        TVR2008Message = 1421
+        TVR2008Message = 1421,
+        // 007's frmKjOrtEval designer ties its OK/Close buttons to GeneralControl: a general control, no entity (None).
+        GeneralControl = None
     }
 }
