@@ -124,6 +124,16 @@ Partial Class InngGiro2
     Sub mVelgpas_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         GLBLong = 1
     End Sub
+    Sub mHistory_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        With FaktHist.DefInstance
+
+            .lngID = DV.Rows(Row).Cells.Item(11).Value
+            .intType = 1
+
+            .ShowDialog()
+
+        End With
+    End Sub
     Sub mInnfriFaktura_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         mInnfriFaktura_Click(eventSender, eventArgs)
     End Sub

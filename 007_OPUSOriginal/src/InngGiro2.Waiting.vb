@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of InngGiro2.*.vb; they wait for forms that stand nowhere (RegBet, Balanse), for left-out forms (RALLAVIK FaktHist; 032's frmExportedInvoiceHistory and ElderixBridge, which 007 cannot reference), for left-out module code (modFaktura's Print*/ValidateInvoiceData, JOURNAL1.pAterforJournal/CreditFeesForCredicare, UpgradeSupport.PasVelg, InvoiceExport, My.Resources frmAutoRead_KIDID) and for what stands nowhere (ExcelHelper, CheckValidInvoiceData, ContainsIllegalStatus, GetInvoicesMissingOcr, MenuAction, ActiveBusiness, InvoiceExportController's batch members, SveaFinansController left out in 022).
+' Left out: members moved unchanged out of InngGiro2.*.vb; they wait for forms that stand nowhere (RegBet, Balanse), for left-out forms (032's frmExportedInvoiceHistory and ElderixBridge, which 007 cannot reference), for left-out module code (modFaktura's Print*/ValidateInvoiceData, JOURNAL1.pAterforJournal/CreditFeesForCredicare, UpgradeSupport.PasVelg, InvoiceExport, My.Resources frmAutoRead_KIDID) and for what stands nowhere (ExcelHelper, CheckValidInvoiceData, ContainsIllegalStatus, GetInvoicesMissingOcr, MenuAction, ActiveBusiness, InvoiceExportController's batch members, SveaFinansController left out in 022).
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Class InngGiro2
@@ -775,17 +775,6 @@ Err_:
             UserMessage.ShowWarning(Me, LoadResString(4447))
         End If
 
-    End Sub
-
-    Sub mHistory_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        With FaktHist.DefInstance
-
-            .lngID = DV.Rows(Row).Cells.Item(11).Value
-            .intType = 1
-
-            .ShowDialog()
-
-        End With
     End Sub
 
     Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

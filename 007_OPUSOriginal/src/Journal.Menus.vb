@@ -72,4 +72,58 @@ Partial Public Class Journal
         mnuPrintPreRequest_Click(eventSender, eventArgs)
     End Sub
 #End Region
+
+#Region "The row's windows (s7-r): the Danish DFG, the orthodontic evaluation and agreement, the pre-request's history"
+    ' The Danish diagnostic and preventive basic service (DKDFG: frmDKDiagnostic, its DKDiagnosticID in the row's RefTBID):
+    ' a new one for the row as frmJrLinje creates it, or the row's one opened again (its print waits in Journal.Events.Waiting.vb).
+    Friend Sub mnuCreateDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCreateDKDFG.Click
+        frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
+        frmDKDiagnostic.DefInstance.ShowDialog()
+        frmDKDiagnostic.DefInstance = Nothing
+    End Sub
+    Friend Sub mnuCreateDKDFG_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCreateDKDFG.Popup
+        mnuCreateDKDFG_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuGetDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetDKDFG.Click
+        frmDKDiagnostic.DefInstance.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
+        frmDKDiagnostic.DefInstance.ShowDialog()
+        frmDKDiagnostic.DefInstance = Nothing
+    End Sub
+    Friend Sub mnuGetDKDFG_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetDKDFG.Popup
+        mnuGetDKDFG_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The orthodontic treatment evaluation of the row (code 29380, its kjoEval ID in RefTBID).
+    Friend Sub mnuHentKjOrtBehEval_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehEval.Click
+        frmKjOrtEval.DefInstance.ID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        frmKjOrtEval.DefInstance.ShowDialog()
+    End Sub
+    Friend Sub mnuHentKjOrtBehEval_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHentKjOrtBehEval.Popup
+        mnuHentKjOrtBehEval_Click(eventSender, eventArgs)
+    End Sub
+
+    ' A new orthodontic treatment agreement (planned print menu, for orthodontists; ID 0 registers a new one, which writes
+    ' its journal row and prints).
+    Friend Sub mnuKjOrtBehAvtale_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuKjOrtBehAvtale.Click
+        frm_KjOrtBehAvtale.DefInstance.ID = 0
+        frm_KjOrtBehAvtale.DefInstance.ShowDialog()
+    End Sub
+    Friend Sub mnuKjOrtBehAvtale_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuKjOrtBehAvtale.Popup
+        mnuKjOrtBehAvtale_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The status history of the row's pre-request (its SEPreRequestID in RefTBID), as frmHenvList's pre-request list shows
+    ' it (FaktHist, type 3).
+    Friend Sub mnuSEFHPStatusHistory_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSEFHPStatusHistory.Click
+        Dim aFaktHist As New FaktHist
+        aFaktHist.intType = 3
+        aFaktHist.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        aFaktHist.ShowDialog()
+    End Sub
+    Friend Sub mnuSEFHPStatusHistory_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSEFHPStatusHistory.Popup
+        mnuSEFHPStatusHistory_Click(eventSender, eventArgs)
+    End Sub
+#End Region
 End Class

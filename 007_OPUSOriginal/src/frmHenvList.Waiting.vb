@@ -99,18 +99,4 @@ Partial Friend Class frmHenvList
         End Try
     End Sub
 
-    ' From frmHenvList.vb: BC30002 Type 'FaktHist' is not defined (RALLAVIK/Original/FaktHist.* left out)
-    Private Sub mListRemissShowStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mListRemissShowStatus.Click
-        Try
-
-            Dim aFaktHist As New FaktHist
-            aFaktHist.intType = 3
-            aFaktHist.lngID = CInt(IkkeNullTall(CInt(TDBGrid(CType(cmnuRightclick.Tag, Integer), GridCons.cTil))))
-            aFaktHist.ShowDialog()
-
-        Catch ex As Exception
-            VisErr(Me, ex, "frmHenvList.mListRemissShowStatus_Click")
-        End Try
-    End Sub
-
 End Class

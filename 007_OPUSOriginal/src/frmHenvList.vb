@@ -1484,6 +1484,19 @@ Error_Renamed:
             VisErr(Me, ex, "frmHenvList.mListRemissOpenInCTakt_Click")
         End Try
     End Sub
+    Private Sub mListRemissShowStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mListRemissShowStatus.Click
+        Try
+
+            Dim aFaktHist As New FaktHist
+            aFaktHist.intType = 3
+            aFaktHist.lngID = CInt(IkkeNullTall(CInt(TDBGrid(CType(cmnuRightclick.Tag, Integer), GridCons.cTil))))
+            aFaktHist.ShowDialog()
+
+        Catch ex As Exception
+            VisErr(Me, ex, "frmHenvList.mListRemissShowStatus_Click")
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Any change to a filter disables print until Velg is pressed again, so the printed header
     ''' always matches the rows shown.

@@ -27,7 +27,9 @@ namespace OPUS.UI.General {
 			MiddleCenter,
 			MiddleLeft,
 			MiddleRight,
-			Right
+			Right,
+			// new (s7-r): 007's FaktHist print button puts its image behind the text (the Overlay of the setter's default).
+			Behind
 		}
 
 		private Control _dockingControl;

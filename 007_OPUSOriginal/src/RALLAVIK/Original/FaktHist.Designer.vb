@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Class FaktHist
 #Region "Windows Form Designer generated code "
 	Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
@@ -15,29 +15,29 @@ Partial Class FaktHist
 		Me.components = New System.ComponentModel.Container()
 		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FaktHist))
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-		Me.fraSEFHP = New RALLAVIK.UI.General.RallavikGroupBox()
-		Me.txtSEFHP = New RALLAVIK.UI.General.RallavikTextBox()
-		Me._optSEFHP_3 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me._optSEFHP_2 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me._optSEFHP_1 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me._optSEFHP_0 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me.cmdSaveSEFHP = New RALLAVIK.UI.General.RallavikButton()
-		Me.lblSEFHPComment = New RALLAVIK.UI.General.RallavikLabel()
-		Me.fraDKdanmark = New RALLAVIK.UI.General.RallavikGroupBox()
-		Me.chkDKNewMember = New RALLAVIK.UI.General.RallavikCheckBox()
-		Me.cmdSave = New RALLAVIK.UI.General.RallavikButton()
-		Me.fraDKCorrectionCode = New RALLAVIK.UI.General.RallavikGroupBox()
-		Me._optCorrectionCode_2 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me._optCorrectionCode_1 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me._optCorrectionCode_0 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me.fraDKSend = New RALLAVIK.UI.General.RallavikGroupBox()
-		Me._optDKdanmark_0 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me._optDKdanmark_1 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me._optDKdanmark_2 = New RALLAVIK.UI.General.RallavikRadioButton()
-		Me.MainPanel = New RALLAVIK.UI.General.RallavikPanel()
-		Me.cmdPrint = New RALLAVIK.UI.General.RallavikButton()
-		Me.LukkPB = New RALLAVIK.UI.General.RallavikButton()
-		Me.lblBetInfo = New RALLAVIK.UI.General.RallavikLabel()
+		Me.fraSEFHP = New OPUS.UI.General.OpusGroupBox()
+		Me.txtSEFHP = New OPUS.UI.General.OpusTextBox()
+		Me._optSEFHP_3 = New OPUS.UI.General.OpusRadioButton()
+		Me._optSEFHP_2 = New OPUS.UI.General.OpusRadioButton()
+		Me._optSEFHP_1 = New OPUS.UI.General.OpusRadioButton()
+		Me._optSEFHP_0 = New OPUS.UI.General.OpusRadioButton()
+		Me.cmdSaveSEFHP = New OPUS.UI.General.OpusButton()
+		Me.lblSEFHPComment = New OPUS.UI.General.OpusLabel()
+		Me.fraDKdanmark = New OPUS.UI.General.OpusGroupBox()
+		Me.chkDKNewMember = New OPUS.UI.General.OpusCheckBox()
+		Me.cmdSave = New OPUS.UI.General.OpusButton()
+		Me.fraDKCorrectionCode = New OPUS.UI.General.OpusGroupBox()
+		Me._optCorrectionCode_2 = New OPUS.UI.General.OpusRadioButton()
+		Me._optCorrectionCode_1 = New OPUS.UI.General.OpusRadioButton()
+		Me._optCorrectionCode_0 = New OPUS.UI.General.OpusRadioButton()
+		Me.fraDKSend = New OPUS.UI.General.OpusGroupBox()
+		Me._optDKdanmark_0 = New OPUS.UI.General.OpusRadioButton()
+		Me._optDKdanmark_1 = New OPUS.UI.General.OpusRadioButton()
+		Me._optDKdanmark_2 = New OPUS.UI.General.OpusRadioButton()
+		Me.MainPanel = New OPUS.UI.General.OpusPanel()
+		Me.cmdPrint = New OPUS.UI.General.OpusButton()
+		Me.LukkPB = New OPUS.UI.General.OpusButton()
+		Me.lblBetInfo = New OPUS.UI.General.OpusLabel()
 		Me.optCorrectionCode = New Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray(components)
 		Me.optDKdanmark = New Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray(components)
 		Me.optSEFHP = New Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray(components)
@@ -80,7 +80,7 @@ Partial Class FaktHist
 		Me.ErrorProvider.SetAllowEmpty(Me.txtSEFHP, True)
 		Me.txtSEFHP.BackColor = System.Drawing.SystemColors.Window
 		Me.txtSEFHP.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.ErrorProvider.SetFieldType(Me.txtSEFHP, RALLAVIK.UI.General.FieldType.Standard)
+		Me.ErrorProvider.SetFieldType(Me.txtSEFHP, OPUS.UI.General.FieldType.Standard)
 		Me.txtSEFHP.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.txtSEFHP.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.txtSEFHP.Location = New System.Drawing.Point(168, 27)
@@ -165,12 +165,12 @@ Partial Class FaktHist
 		Me.cmdSaveSEFHP.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cmdSaveSEFHP.DockingControl = Nothing
 		Me.cmdSaveSEFHP.Enabled = False
-		Me.PermissionProvider.SetEntity(Me.cmdSaveSEFHP, CType(0, RALLAVIK.Main.Entity))
+		Me.PermissionProvider.SetEntity(Me.cmdSaveSEFHP, CType(0, OPUS.Main.Entity))
 		Me.cmdSaveSEFHP.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cmdSaveSEFHP.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdSaveSEFHP.Location = New System.Drawing.Point(316, 60)
 		Me.cmdSaveSEFHP.Name = "cmdSaveSEFHP"
-		Me.PermissionProvider.SetPermission(Me.cmdSaveSEFHP, CType(0, RALLAVIK.Main.Permission))
+		Me.PermissionProvider.SetPermission(Me.cmdSaveSEFHP, CType(0, OPUS.Main.Permission))
 		Me.cmdSaveSEFHP.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.cmdSaveSEFHP.Size = New System.Drawing.Size(75, 23)
 		Me.cmdSaveSEFHP.TabIndex = 17
@@ -226,12 +226,12 @@ Partial Class FaktHist
 		Me.cmdSave.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cmdSave.DockingControl = Nothing
 		Me.cmdSave.Enabled = False
-		Me.PermissionProvider.SetEntity(Me.cmdSave, CType(0, RALLAVIK.Main.Entity))
+		Me.PermissionProvider.SetEntity(Me.cmdSave, CType(0, OPUS.Main.Entity))
 		Me.cmdSave.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cmdSave.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdSave.Location = New System.Drawing.Point(316, 60)
 		Me.cmdSave.Name = "cmdSave"
-		Me.PermissionProvider.SetPermission(Me.cmdSave, CType(0, RALLAVIK.Main.Permission))
+		Me.PermissionProvider.SetPermission(Me.cmdSave, CType(0, OPUS.Main.Permission))
 		Me.cmdSave.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.cmdSave.Size = New System.Drawing.Size(69, 21)
 		Me.cmdSave.TabIndex = 14
@@ -388,14 +388,14 @@ Partial Class FaktHist
 		Me.cmdPrint.BackColor = System.Drawing.Color.Transparent
 		Me.cmdPrint.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cmdPrint.DockingControl = Nothing
-		Me.PermissionProvider.SetEntity(Me.cmdPrint, CType(0, RALLAVIK.Main.Entity))
+		Me.PermissionProvider.SetEntity(Me.cmdPrint, CType(0, OPUS.Main.Entity))
 		Me.cmdPrint.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cmdPrint.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdPrint.Image = CType(resources.GetObject("cmdPrint.Image"), System.Drawing.Image)
-		Me.cmdPrint.ImageTextAlign = RALLAVIK.UI.General.RallavikButton.ImageTextAlignStyles.Behind
+		Me.cmdPrint.ImageTextAlign = OPUS.UI.General.OpusButton.ImageTextAlignStyles.Behind
 		Me.cmdPrint.Location = New System.Drawing.Point(509, 2)
 		Me.cmdPrint.Name = "cmdPrint"
-		Me.PermissionProvider.SetPermission(Me.cmdPrint, CType(0, RALLAVIK.Main.Permission))
+		Me.PermissionProvider.SetPermission(Me.cmdPrint, CType(0, OPUS.Main.Permission))
 		Me.cmdPrint.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.cmdPrint.Size = New System.Drawing.Size(24, 23)
 		Me.cmdPrint.TabIndex = 14
@@ -406,12 +406,12 @@ Partial Class FaktHist
 		Me.LukkPB.BackColor = System.Drawing.Color.Transparent
 		Me.LukkPB.Cursor = System.Windows.Forms.Cursors.Default
 		Me.LukkPB.DockingControl = Nothing
-		Me.PermissionProvider.SetEntity(Me.LukkPB, CType(0, RALLAVIK.Main.Entity))
+		Me.PermissionProvider.SetEntity(Me.LukkPB, CType(0, OPUS.Main.Entity))
 		Me.LukkPB.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.LukkPB.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.LukkPB.Location = New System.Drawing.Point(538, 2)
 		Me.LukkPB.Name = "LukkPB"
-		Me.PermissionProvider.SetPermission(Me.LukkPB, CType(0, RALLAVIK.Main.Permission))
+		Me.PermissionProvider.SetPermission(Me.LukkPB, CType(0, OPUS.Main.Permission))
 		Me.LukkPB.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.LukkPB.Size = New System.Drawing.Size(75, 23)
 		Me.LukkPB.TabIndex = 2
@@ -478,29 +478,29 @@ Partial Class FaktHist
 
 	End Sub
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents txtSEFHP As RALLAVIK.UI.General.RallavikTextBox
-	Public WithEvents _optSEFHP_3 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents _optSEFHP_2 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents _optSEFHP_1 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents _optSEFHP_0 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents cmdSaveSEFHP As RALLAVIK.UI.General.RallavikButton
-	Public WithEvents lblSEFHPComment As RALLAVIK.UI.General.RallavikLabel
-	Public WithEvents fraSEFHP As RALLAVIK.UI.General.RallavikGroupBox
-	Public WithEvents chkDKNewMember As RALLAVIK.UI.General.RallavikCheckBox
-	Public WithEvents cmdSave As RALLAVIK.UI.General.RallavikButton
-	Public WithEvents _optCorrectionCode_2 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents _optCorrectionCode_1 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents _optCorrectionCode_0 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents fraDKCorrectionCode As RALLAVIK.UI.General.RallavikGroupBox
-	Public WithEvents _optDKdanmark_0 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents _optDKdanmark_1 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents _optDKdanmark_2 As RALLAVIK.UI.General.RallavikRadioButton
-	Public WithEvents fraDKSend As RALLAVIK.UI.General.RallavikGroupBox
-	Public WithEvents fraDKdanmark As RALLAVIK.UI.General.RallavikGroupBox
-	Public WithEvents LukkPB As RALLAVIK.UI.General.RallavikButton
-	Public WithEvents cmdPrint As RALLAVIK.UI.General.RallavikButton
-	Public WithEvents lblBetInfo As RALLAVIK.UI.General.RallavikLabel
-	Public WithEvents MainPanel As RALLAVIK.UI.General.RallavikPanel
+	Public WithEvents txtSEFHP As OPUS.UI.General.OpusTextBox
+	Public WithEvents _optSEFHP_3 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optSEFHP_2 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optSEFHP_1 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optSEFHP_0 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents cmdSaveSEFHP As OPUS.UI.General.OpusButton
+	Public WithEvents lblSEFHPComment As OPUS.UI.General.OpusLabel
+	Public WithEvents fraSEFHP As OPUS.UI.General.OpusGroupBox
+	Public WithEvents chkDKNewMember As OPUS.UI.General.OpusCheckBox
+	Public WithEvents cmdSave As OPUS.UI.General.OpusButton
+	Public WithEvents _optCorrectionCode_2 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optCorrectionCode_1 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optCorrectionCode_0 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents fraDKCorrectionCode As OPUS.UI.General.OpusGroupBox
+	Public WithEvents _optDKdanmark_0 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optDKdanmark_1 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents _optDKdanmark_2 As OPUS.UI.General.OpusRadioButton
+	Public WithEvents fraDKSend As OPUS.UI.General.OpusGroupBox
+	Public WithEvents fraDKdanmark As OPUS.UI.General.OpusGroupBox
+	Public WithEvents LukkPB As OPUS.UI.General.OpusButton
+	Public WithEvents cmdPrint As OPUS.UI.General.OpusButton
+	Public WithEvents lblBetInfo As OPUS.UI.General.OpusLabel
+	Public WithEvents MainPanel As OPUS.UI.General.OpusPanel
 	Public WithEvents optCorrectionCode As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
 	Public WithEvents optDKdanmark As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
 	Public WithEvents optSEFHP As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray

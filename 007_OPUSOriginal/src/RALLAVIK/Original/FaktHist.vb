@@ -2,12 +2,12 @@ Option Strict Off
 Option Explicit On
 
 Imports OPUS.Original
-Imports RALLAVIK.UI.General
-Imports RALLAVIK.Rome.Service
+Imports OPUS.UI.General
+Imports OPUS.Rome.Service
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Friend Class FaktHist
-	Inherits RALLAVIK.UI.General.frmBase
+	Inherits OPUS.UI.General.frmBase
     Private Shared m_vb6FormDefInstance As FaktHist
     Private Shared m_InitializingDefInstance As Boolean
 	''' <summary>
@@ -28,7 +28,7 @@ Friend Class FaktHist
 	Private Const colInsurance2 As Short = 4
 	Private Const colHon As Short = 5
 	Private Const colKODE As Short = 6
-    Private arrGrid As RALLAVIKXarrayDB = New RALLAVIKXarrayDB
+    Private arrGrid As OPUSXarrayDB = New OPUSXarrayDB
 
     Public Sub New()
         MyBase.New()
@@ -92,7 +92,7 @@ Friend Class FaktHist
                     Dim CaseNo As String = CStr(sqlGet("SELECT CaseNo FROM SEPrerequest as S WHERE S.SEPrerequestID = " & lngID, True, Nothing))
                     Dim lngPID As Long = CLng(sqlGet("SELECT PID FROM seprerequest WHERE seprerequestID = " & lngID, True, Nothing))
                     Dim strJournalSQL As String = "Insert into Journal (PID,Tekst,BID,RID,User_ID,Dato,KODE,Status,Fakturert, RefTBID) " & _
-                            "values (" & lngPID & ",'Godkänd förhandsprövning, ärendenr " & Replace(CaseNo, "'", "''") & "'," & pubWID & "," & pubCID & "," & RALLAVIK.Global.RallavikGlobal.Instance.ActiveUser.UserID.ToString & "," & sqlDato(Today, False, (VB6.Format(Now, "HH:MM"))) & _
+                            "values (" & lngPID & ",'Godkänd förhandsprövning, ärendenr " & Replace(CaseNo, "'", "''") & "'," & pubWID & "," & pubCID & "," & OPUS.Global.OpusGlobal.Instance.ActiveUser.UserID.ToString & "," & sqlDato(Today, False, (VB6.Format(Now, "HH:MM"))) & _
                             ", " & 22305 & ",'U'," & Val(CStr(True)) & ", " & lngID & ")"
                     ' The insert runs before the status UPDATE, so if it throws, the status is not
                     ' written either.
@@ -137,7 +137,7 @@ Friend Class FaktHist
 
             ' The Danish insurer frame and the insurance columns depend on this same condition in
             ' IniGrid and SettInfo, so all four places must change together.
-            If RallavikLang = 2 And objPas.Code1 <> -32000 Then
+            If OpusLang = 2 And objPas.Code1 <> -32000 Then
                 fraDKdanmark.Visible = True
                 ' Both frames sit at the same spot, and the grid is pushed below whichever one is
                 ' shown. The two language conditions exclude each other, so at most one frame
@@ -145,7 +145,7 @@ Friend Class FaktHist
                 TDBGrid.Top = fraDKdanmark.Top + fraDKdanmark.Height + 5
             End If
 
-            If RallavikLang = 1 And intType = 3 Then
+            If OpusLang = 1 And intType = 3 Then
                 fraSEFHP.Visible = True
                 TDBGrid.Top = fraSEFHP.Top + fraSEFHP.Height + 5
             End If
@@ -299,7 +299,7 @@ Friend Class FaktHist
             ' The array is rebuilt, and the append order below sets the column indexes named by
             ' the constants.
             arrGrid = Nothing
-            arrGrid = New RALLAVIKXarrayDB
+            arrGrid = New OPUSXarrayDB
 
             arrGrid.AppendColumn(LoadResString(2062), Type.GetType("System.String"), 70)
             arrGrid.AppendColumn(LoadResString(2063), Type.GetType("System.String"), 50)
@@ -310,7 +310,7 @@ Friend Class FaktHist
                 arrGrid.AppendColumn(LoadResString(2064), Type.GetType("System.String"), 50)
             End If
 
-            If RallavikLang = 2 And objPas.Code1 <> -32000 Then
+            If OpusLang = 2 And objPas.Code1 <> -32000 Then
                 arrGrid.AppendColumn(LoadResString(7002), Type.GetType("System.Decimal"), 75)
                 arrGrid.AppendColumn(LoadResString(7003), Type.GetType("System.Decimal"), 75)
             Else
@@ -338,7 +338,7 @@ Friend Class FaktHist
                 .DisplayColumns(colHon).Width = 75
                 .DisplayColumns(colKODE).Width = 0
 
-                If RallavikLang = 2 And objPas.Code1 <> -32000 Then
+                If OpusLang = 2 And objPas.Code1 <> -32000 Then
                     .DisplayColumns(colInsurance1).Width = 75
                     .DisplayColumns(colInsurance2).Width = 75
                 Else
@@ -366,7 +366,7 @@ Friend Class FaktHist
 
                     .Splits(0).DisplayColumns(colKODE).Visible = False
 
-                    If RallavikLang = 2 And objPas.Code1 <> -32000 Then
+                    If OpusLang = 2 And objPas.Code1 <> -32000 Then
                         .Columns(colInsurance1).NumberFormat = "Fixed"
                         .Splits(0).DisplayColumns(colInsurance1).Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Far
                         .Columns(colInsurance2).NumberFormat = "Fixed"
@@ -447,7 +447,7 @@ Friend Class FaktHist
                 lblBetInfo.Text = LoadResString(4977) & ": " & sistbet
             End If
         End If
-        If RallavikLang = 2 And objPas.Code1 <> -32000 Then
+        If OpusLang = 2 And objPas.Code1 <> -32000 Then
             Dim rsData As New ADODB.Recordset
             Dim varData As Object
             Select Case intType
@@ -463,7 +463,7 @@ Friend Class FaktHist
                         " FROM DKdanmarkJournal left join Journal on Journal.ID = DKdanmarkJournal.Journal_ID" & _
                         " WHERE BetID = " & lngID, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
                 ' This leaves the whole method, not just the Select. The SE block below is
-                ' unaffected only because it needs RallavikLang 1.
+                ' unaffected only because it needs OpusLang 1.
                 Case Else
                     Exit Sub
             End Select
@@ -514,7 +514,7 @@ Friend Class FaktHist
             rsData = Nothing
         End If
 
-        If RallavikLang = 1 And intType = 3 Then
+        If OpusLang = 1 And intType = 3 Then
             Dim rsData As New ADODB.Recordset
             rsData.Open("SELECT Status, StatusNote FROM SEPrerequest WHERE SEPrerequestID = " & lngID, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             If rsData.EOF = False Then
