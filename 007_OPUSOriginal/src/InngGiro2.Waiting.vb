@@ -1,4 +1,4 @@
-' Left out: members moved unchanged out of InngGiro2.*.vb; they wait for the form that stands nowhere RegBet (register a payment: nothing tells what it saves), for left-out forms (RALLAVIK FaktHist; 032's frmExportedInvoiceHistory, left out of 032 for Facade.Economy/Facility), for left-out module code (modFaktura's Print*/ValidateInvoiceData, JOURNAL1.pAterforJournal/CreditFeesForCredicare, UpgradeSupport.PasVelg) and for what stands nowhere (ExcelHelper, CheckValidInvoiceData, ContainsIllegalStatus, GetInvoicesMissingOcr, IsOcrSettingEnabled, MenuAction, OPUS.Main.ActiveBusiness, the InvoiceExport controller's row, fee and batch members (GetInvoiceRowsOnInvoiceIDs, HasInvoiceRemainderFee, ExportInvoices, DeleteExportBatch ...)); s7-N: the load path, the option handlers and the due-date change came back.
+' Left out: members moved unchanged out of InngGiro2.*.vb; they wait for the form that stands nowhere RegBet (register a payment: nothing tells what it saves), for left-out forms (032's frmExportedInvoiceHistory, left out of 032 for Facade.Economy/Facility), for left-out module code (modFaktura's Print*/ValidateInvoiceData, JOURNAL1.pAterforJournal/CreditFeesForCredicare, UpgradeSupport.PasVelg) and for what stands nowhere (ExcelHelper, CheckValidInvoiceData, ContainsIllegalStatus, GetInvoicesMissingOcr, IsOcrSettingEnabled, MenuAction, OPUS.Main.ActiveBusiness, the InvoiceExport controller's row, fee and batch members (GetInvoiceRowsOnInvoiceIDs, HasInvoiceRemainderFee, ExportInvoices, DeleteExportBatch ...)); s7-N: the load path, the option handlers and the due-date change came back.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Class InngGiro2
@@ -420,17 +420,6 @@ Err_:
             'Kan ikke tape. Bare kjøp hvor mer enn et purregebyr <> 0, kan tapes!
             Exit Sub
         End If
-    End Sub
-
-    Sub mHistory_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        With FaktHist.DefInstance
-
-            .lngID = DV.Rows(Row).Cells.Item(11).Value
-            .intType = 1
-
-            .ShowDialog()
-
-        End With
     End Sub
 
     Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

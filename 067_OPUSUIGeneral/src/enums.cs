@@ -79,7 +79,9 @@ namespace OPUS.UI.General
 		// new (s7-p): 007's frm_TraumeU, frm_TraumeD and frm_KjeveOrt designers; likewise General.
 		Chars = General, IntField1 = General, LongNumber = General, NoType = General, STRING_CONTROL = General, StringNotNull = General,
 		TextArea = General, TextFieldDefaultFrom = General, _Number = General, fcDescription = General, strType = General,
-		uFreeText = General
+		uFreeText = General,
+		// new (s7-r): 007's frmDKDiagnostic designer; FT_STRING is String under another name, DBField likewise General.
+		FT_STRING = String, DBField = General
 	}
 
 	/// <summary>
@@ -252,7 +254,12 @@ namespace OPUS.UI.General
 		ReportPrintList = List,
 		// 007's trauma charts (frm_TraumeU's rptTraumeU, frm_TraumeD's form) and frm_KjeveOrt's case print pass these: a plain
 		// report, the Standard profile.
-		Traume = Standard, Normal = Standard, ptReport = Standard
+		Traume = Standard, Normal = Standard, ptReport = Standard,
+		// 007's frm_KjOrtBehAvtale previews its specification (rptKjOrtSpes) with OpusReportPreview (the PrintPreview
+		// type) and prints the agreement's calculation with AVTALE_TIMEBEHANDLER, the agreement's profile (Laser), as
+		// modKjOrt.PrintBehAvtale prints the agreement.
+		OpusReportPreview = PrintPreview,
+		AVTALE_TIMEBEHANDLER = Laser
 	}
 
 	/// <summary>

@@ -791,6 +791,8 @@ namespace OPUS.Main
         // 007's Journal.SettKnapper shows the eQulan button with read access to TVR2008 and the deviation menu with read
         // access to PatientOverview; no seed or upgrade step registers either: new.
         TVR2008 = 1422,
-        PatientOverview = 1423
+        PatientOverview = 1423,
+        // 007's frmKjOrtEval designer ties its OK/Close buttons to GeneralControl: a general control, no entity (None).
+        GeneralControl = None
     }
 }
