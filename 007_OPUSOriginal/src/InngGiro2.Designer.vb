@@ -208,6 +208,7 @@ Partial Class InngGiro2
         AddHandler Me.mEndreRest.Click, AddressOf mEndreRest_Click
         AddHandler Me.mEndreForfall.Popup, AddressOf mEndreForfall_Popup
         AddHandler Me.mEndreForfall.Click, AddressOf mEndreForfall_Click
+        AddHandler Me.mHistory.Click, AddressOf mHistory_Click
     End Sub
 #End Region
 End Class
