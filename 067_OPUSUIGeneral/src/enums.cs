@@ -58,6 +58,8 @@ namespace OPUS.UI.General
 		// The names 007's setup and survey forms pass (frmTimepriser, CfgSkolekrets, frm_rptTekster, frmdeftrygd,
 		// frmPasientStat, frmUtskriftFakturor, frmOmsetn2, frmOpJour); likewise General.
 		NotSet = General, STRING_TYPE = General, Check = General, All = General, ftCharacter = General, NamedList = General,
+		// The names 007's frmChangeTechnicianAmount (an amount: the Number rule), frmEndreBeh and frmRecordInfo pass.
+		eNumber = Number, FieldTypeLook = General, AllTypes = General,
 		NumericExLeadingZero = General,
 		// frmRptFDoctorCert2's designer; likewise General.
 		LongString = General,

@@ -335,7 +335,11 @@ namespace OPUS.Main
         DentEdu = 1073741824,
         // 007's frm_StatusSok (s7-O) heads the birth-date column "customer number" in this minor type; stands nowhere: new
         // bit, the last one free (the sign bit).
-        Denit = int.MinValue
+        Denit = int.MinValue,
+        // 007's frmEndreBeh (OPUS_Und, the teaching install) and frmMottaHenvisning (Tannlege, whose dentist button takes
+        // the doctor wording, as Dentist gives 032's frmSearch): the same types under other names.
+        OPUS_Und = DentEdu,
+        Tannlege = Dentist
     }
 
     [Serializable]

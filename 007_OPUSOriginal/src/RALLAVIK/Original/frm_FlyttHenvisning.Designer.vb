@@ -1,5 +1,5 @@
 Imports OPUS.Original
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Class frm_FlyttHenvisning
 #Region "Windows Form Designer generated code "
 	Public Sub New()
@@ -19,17 +19,17 @@ Partial Class frm_FlyttHenvisning
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents cmdClose As UI.General.RallavikButton
-	Public WithEvents cmdMove As UI.General.RallavikButton
-	Public WithEvents lblTekst2 As UI.General.RallavikLabel
-	Public WithEvents lblTekst1 As UI.General.RallavikLabel
-	Public WithEvents lblDato2 As UI.General.RallavikLabel
-	Public WithEvents Label4 As UI.General.RallavikLabel
-	Public WithEvents lblDato1 As UI.General.RallavikLabel
-	Public WithEvents Label3 As UI.General.RallavikLabel
-	Public WithEvents Frame1 As UI.General.RallavikGroupBox
+	Public WithEvents cmdClose As OPUS.UI.General.OpusButton
+	Public WithEvents cmdMove As OPUS.UI.General.OpusButton
+	Public WithEvents lblTekst2 As OPUS.UI.General.OpusLabel
+	Public WithEvents lblTekst1 As OPUS.UI.General.OpusLabel
+	Public WithEvents lblDato2 As OPUS.UI.General.OpusLabel
+	Public WithEvents Label4 As OPUS.UI.General.OpusLabel
+	Public WithEvents lblDato1 As OPUS.UI.General.OpusLabel
+	Public WithEvents Label3 As OPUS.UI.General.OpusLabel
+	Public WithEvents Frame1 As OPUS.UI.General.OpusGroupBox
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
-    Public WithEvents Label1 As UI.General.RallavikLabel
+    Public WithEvents Label1 As OPUS.UI.General.OpusLabel
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.
@@ -37,16 +37,16 @@ Partial Class frm_FlyttHenvisning
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_FlyttHenvisning))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.cmdClose = New UI.General.RallavikButton()
-        Me.cmdMove = New UI.General.RallavikButton()
-        Me.Frame1 = New UI.General.RallavikGroupBox()
-        Me.lblTekst2 = New UI.General.RallavikLabel()
-        Me.lblTekst1 = New UI.General.RallavikLabel()
-        Me.lblDato2 = New UI.General.RallavikLabel()
-        Me.Label4 = New UI.General.RallavikLabel()
-        Me.lblDato1 = New UI.General.RallavikLabel()
-        Me.Label3 = New UI.General.RallavikLabel()
-        Me.Label1 = New UI.General.RallavikLabel()
+        Me.cmdClose = New OPUS.UI.General.OpusButton()
+        Me.cmdMove = New OPUS.UI.General.OpusButton()
+        Me.Frame1 = New OPUS.UI.General.OpusGroupBox()
+        Me.lblTekst2 = New OPUS.UI.General.OpusLabel()
+        Me.lblTekst1 = New OPUS.UI.General.OpusLabel()
+        Me.lblDato2 = New OPUS.UI.General.OpusLabel()
+        Me.Label4 = New OPUS.UI.General.OpusLabel()
+        Me.lblDato1 = New OPUS.UI.General.OpusLabel()
+        Me.Label3 = New OPUS.UI.General.OpusLabel()
+        Me.Label1 = New OPUS.UI.General.OpusLabel()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
         CType(Me.ErrorProvider, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Frame1.SuspendLayout()

@@ -70,6 +70,8 @@ namespace OPUS.Data.Main
         PersonActor = 59,
         FK65ActorID = 60,
         // The name 007's Service/Journal pass to CheckIfActorIsSelected for the active customer, a patient (new member).
-        cust = Patient
+        cust = Patient,
+        // 007's frmMottaHenvisning searches a referring hygienist (read from Customer as the hygienist customers are).
+        Hygieniker = DentalHygienistCustomer
     }
 }
