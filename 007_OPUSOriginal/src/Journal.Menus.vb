@@ -126,4 +126,34 @@ Partial Public Class Journal
         mnuSEFHPStatusHistory_Click(eventSender, eventArgs)
     End Sub
 #End Region
+
+#Region "The received referral's date and place (s7-u)"
+    ' The referral date of the row's received referral (code 22150/22151, whose RefDato SjekkKjOrt reads): frmSetRefDato
+    ' offers a past date, and OK stores it in the row, as InitNyJrLn stores the date OpenReceivedReferal asks for.
+    Friend Sub mnuMottattHenvisningAddDate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisningAddDate.Click
+        Dim f As New frmSetRefDato
+        If f.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso f.dtpNullable.Value IsNot Nothing Then
+            Dim lstParams As New List(Of SqlClient.SqlParameter)
+            lstParams.Add(New SqlClient.SqlParameter("@RefDato", CDate(f.dtpNullable.Value).Date))
+            lstParams.Add(New SqlClient.SqlParameter("@ID", CInt(objJr.rs.Fields("ID").Value)))
+            OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("UPDATE Journal SET RefDato = @RefDato WHERE ID = @ID", Nothing, lstParams, Nothing, 30, CommandType.Text)
+        End If
+    End Sub
+    Friend Sub mnuMottattHenvisningAddDate_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisningAddDate.Popup
+        mnuMottattHenvisningAddDate_Click(eventSender, eventArgs)
+    End Sub
+
+    ' Move the row's referral before another line (frm_FlyttHenvisning): the window takes the row's ID, code and status,
+    ' the fields its GetData and cmdMove read.
+    Friend Sub mnuFlyttHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFlyttHenvisning.Click
+        Dim f As New frm_FlyttHenvisning
+        f.ID = CInt(objJr.rs.Fields("ID").Value)
+        f.oKode = CInt(objJr.rs.Fields("Kode").Value)
+        f.Status = objJr.rs.Fields("Status").Value & ""
+        f.ShowDialog()
+    End Sub
+    Friend Sub mnuFlyttHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFlyttHenvisning.Popup
+        mnuFlyttHenvisning_Click(eventSender, eventArgs)
+    End Sub
+#End Region
 End Class
