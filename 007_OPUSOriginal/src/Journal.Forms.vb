@@ -959,11 +959,6 @@ Partial Public Class Journal
         ' Reset after the dialog, whether or not a line was added.
         GLBLong = 0
     End Sub
-    ' From Journal.frm.3.vb; waits for: 'frmRecordInfo' is not declared. It may be inaccessible due to its protection level.
-	Friend Sub mVivJrTxt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mVivJrTxt.Click
-        ' Shows the shared DefInstance modally, so the journal waits until it is closed.
-        frmRecordInfo.DefInstance.ShowDialog()
-    End Sub
 
     ' From Journal.frm.4.vb; waits for: Type 'frmChangeTechnicianAmount' is not defined.
     Private Sub mnuChangeTechnicianAmount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -7944,10 +7944,6 @@ Partial Public Class Journal
 	Friend Sub mPerioReg_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mPerioReg.Popup
 		mPerioReg_Click(eventSender, eventArgs)
 	End Sub
-    ' From Journal.frm.3.vb; waits for: 'mVivJrTxt_Click' is not declared. It may be inaccessible due to its protection level.
-	Friend Sub mVivJrTxt_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mVivJrTxt.Popup
-		mVivJrTxt_Click(eventSender, eventArgs)
-	End Sub
 
     ' From Journal.15.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>

@@ -155,5 +155,14 @@ Partial Public Class Journal
     Friend Sub mnuFlyttHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFlyttHenvisning.Popup
         mnuFlyttHenvisning_Click(eventSender, eventArgs)
     End Sub
+
+    ' The row's record info (frmRecordInfo), moved unchanged from Journal.Forms.vb/Journal.Gaps.vb (s7-u).
+	Friend Sub mVivJrTxt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mVivJrTxt.Click
+        ' Shows the shared DefInstance modally, so the journal waits until it is closed.
+        frmRecordInfo.DefInstance.ShowDialog()
+    End Sub
+	Friend Sub mVivJrTxt_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mVivJrTxt.Popup
+		mVivJrTxt_Click(eventSender, eventArgs)
+	End Sub
 #End Region
 End Class
