@@ -16,7 +16,6 @@ Partial Friend Class frmKelaRpt
     Public WithEvents chkExamOncePerYear As OPUS.UI.General.OpusCheckBox
     Public WithEvents chkExamEveryOtherYear As OPUS.UI.General.OpusCheckBox
 
-    Public Property JournalRowIds As List(Of Integer)
 
     ''' <summary>
     ''' Fills the claim form for one claim and shows it only if at least one reimbursable row was

@@ -519,5 +519,4 @@ ErrHandler:
 
     End Sub
 
-    Public Property JournalRowIds As List(Of Integer)
 End Class

@@ -43,4 +43,21 @@ Partial Module modIslandsk
         OpusIsTRRefundOrthoText = [Enum].GetName(GetType(OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs), RefClass)
         If OpusIsTRRefundOrthoText Is Nothing Then OpusIsTRRefundOrthoText = ""
     End Function
+    ' Written from its callers (IcelandChangeReimbursementForm.SetPredefinedValues, frmJrLinje's Icelandic branch): fills the
+    ' combo with the patient classes, each shown by OpusIsTRRefundText and kept as its value (as Norsk.FillcboNODekning does for
+    ' the Norwegian categories), and selects the first.
+    Public Sub FillcboIsRef(ByRef cbo As System.Windows.Forms.ComboBox)
+        cbo.Items.Clear()
+        For Each RefClass As OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs In [Enum].GetValues(GetType(OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs))
+            cbo.Items.Add(New Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem(OpusIsTRRefundText(RefClass), RefClass))
+        Next
+        If cbo.Items.Count > 0 Then cbo.SelectedIndex = 0
+    End Sub
+
+    ' Written from its callers (IcelandChangeReimbursementForm.UpdateSjukraCompensation, frmJrLinje.SettIsPriser): the refund
+    ' of a fee, the rate (percent) of the lesser of the charged fee and the reference amount, as UpdateSjukraCompensation works
+    ' out beside its call.
+    Public Function SettRefundIs(ByVal ChargedFee As Double, ByVal ReferenceAmount As Double, ByVal RatePercent As Double) As Double
+        Return Math.Min(ChargedFee, ReferenceAmount) * RatePercent / 100
+    End Function
 End Module

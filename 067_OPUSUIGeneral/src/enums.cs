@@ -81,7 +81,9 @@ namespace OPUS.UI.General
 		TextArea = General, TextFieldDefaultFrom = General, _Number = General, fcDescription = General, strType = General,
 		uFreeText = General,
 		// new (s7-r): 007's frmDKDiagnostic designer; FT_STRING is String under another name, DBField likewise General.
-		FT_STRING = String, DBField = General
+		FT_STRING = String, DBField = General,
+		// new (s7-v): 007's frmKelaRpt and frmNOTrygdSoknad designers; likewise General.
+		OptionalTextBox = General, StringProperty = General
 	}
 
 	/// <summary>

@@ -793,6 +793,9 @@ namespace OPUS.Main
         TVR2008 = 1422,
         PatientOverview = 1423,
         // 007's frmKjOrtEval designer ties its OK/Close buttons to GeneralControl: a general control, no entity (None).
-        GeneralControl = None
+        GeneralControl = None,
+        // 007's frmIsTrygdSoknad designer (s7-v) ties its buttons to TrygdeSoknad (the insurance application); no seed or
+        // upgrade step registers it: new (a number well clear of the last one).
+        TrygdeSoknad = 1481
     }
 }

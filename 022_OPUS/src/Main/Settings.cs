@@ -517,7 +517,10 @@ namespace OPUS.Main
         DocAlertNyJrLn = AlertDiagnose,
         // new (s7-b): InitNyJrLn shows a flashed diagnosis line (group D) in its own window, instead of saving it at once,
         // when this is set; no window sets it and the first commit gives it no value: an unused number.
-        ShowDocLineSepWin = 902
+        ShowDocLineSepWin = 902,
+        // new (s7-v): 007's frmKelaRpt keeps its 'print the report' check box in this record setting; the first commit
+        // gives it no value: an unused number.
+        kelaPrintReport = 903
     }
 
     /// <summary>
