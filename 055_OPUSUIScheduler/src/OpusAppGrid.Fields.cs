@@ -261,6 +261,14 @@ namespace OPUS.UI.Scheduler
             set { _filterInUse = value; }
         }
 
+        // SchedulerUI.ToolBar_ButtonClick's hide-bookings button toggles it: the bookings are not painted while it is set.
+        private bool _hideBooking;
+        public bool HideBooking
+        {
+            get { return _hideBooking; }
+            set { _hideBooking = value; Invalidate(); }
+        }
+
         public bool Privacy
         {
             get { return _privacy; }

@@ -127,6 +127,8 @@ namespace OPUS.UI.Scheduler
 
                 foreach (TimeSlot timeslot in column.Timeslots)
                 {
+                    if (_hideBooking && timeslot is Booking)
+                        continue; // the tool bar's hide-bookings button: the column shows its working hours and preblocks only
                     OpusPaintTimeSlot(bPrint, rect, timeslot, grfx);
 
                     Booking booking = timeslot as Booking;

@@ -1,6 +1,6 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.3.2.cs; each member with its first error:
-//   private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)  --  CS1061: 'OpusAppGrid' does not contain a definition for 'HideBooking' and no accessible extension method 'HideBooking' accepting a first argument of type 'OpusAppGrid' could be found (are you missing a using directive or an assembly reference?)
+//   private void ToolBar_ButtonClick(object sender, ToolStripItemClickedEventArgs e)  --  CS0103: The name 'DisplaySearch' does not exist in the current context (SchedulerUI.6.Waiting.cs: SearchFreeBlock reads another version's byte Cell.Hour/Minute); then GetWaitingList
 //   private void cmdProviderSetting_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerEmployee' and no accessible extension method 'OpenPlannerEmployee' accepting a first argument of type 'UIScheduler' could be found
 using System;
 using System.Data;

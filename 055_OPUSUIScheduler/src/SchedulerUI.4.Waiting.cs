@@ -3,7 +3,7 @@
 //   private void mnuSendSMS_Click(object sender, EventArgs e)  --  CS0117: 'SMS_State' does not contain a definition for 'NotExist'
 //   private void mnuSendSMSReminder_Click(object sender, EventArgs e)  --  CS0117: 'SMS_State' does not contain a definition for 'NotExist'
 //   private void RepeatPreBlock(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'RepeatPreBlock' and no accessible extension method 'RepeatPreBlock' accepting a first argument of type 'UIScheduler' could be found (are you missing a using directive or an assembly reference?)
-//   private bool OpenNewBooking(object sender)  --  CS0117: 'PlannerSettings' does not contain a definition for 'AutomaticAssignEmployeeResource'
+//   private bool OpenNewBooking(object sender)  --  CS0117: 'PlannerSettings' does not contain a definition for 'AutomaticAssignEmployeeResource' (no seed or SQL of 070 gives it, and 022's GroupSetting.CheckPlannerSetting admits only the seeded settings: a new number would throw on every booking); then GetWaitingList. Its remittance step builds: BookingFacade is 022's class Facade (Facade.Remittance, the RemittanceController), RemittanceStatusEnum.Resolved new
 using System;
 using System.Data;
 using System.Drawing;
@@ -23,7 +23,8 @@ using Infragistics.Win;
 using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win.UltraWinEditors;
 using BookingEntities = OPUS.BusinessLogic.Entities;
-using BookingEnums = OPUS.BusinessLogic.Enums;
+// 022 writes RemittanceStatusEnum in OPUS.BusinessLogic: using BookingEnums = OPUS.BusinessLogic.Enums;
+using BookingEnums = OPUS.BusinessLogic;
 using BookingFacade = OPUS.BusinessLogic.Facade;
 
 namespace OPUS.UI.Scheduler

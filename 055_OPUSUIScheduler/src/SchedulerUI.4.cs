@@ -20,7 +20,8 @@ using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win.UltraWinEditors;
 
 using BookingEntities = OPUS.BusinessLogic.Entities;
-using BookingEnums = OPUS.BusinessLogic.Enums;
+// 022 writes RemittanceStatusEnum in OPUS.BusinessLogic: using BookingEnums = OPUS.BusinessLogic.Enums;
+using BookingEnums = OPUS.BusinessLogic;
 using BookingFacade = OPUS.BusinessLogic.Facade;
 
 namespace OPUS.UI.Scheduler

@@ -2,7 +2,7 @@
 // Moved unchanged from SchedulerUI.7.cs; each member with its first error:
 //   private void cmdRepeatWeek(object sender, EventArgs e)  --  CS0117: 'eSchedulerView' does not contain a definition for 'Resource'
 //   private void cmdDeleteWeek(object sender, EventArgs e)  --  CS1739: The best overload for 'DeleteWorkPeriodByOpusWeek' does not have a parameter named 'checkWP'
-//   private void GetWaitingList()  --  CS0117: 'WaitingListDataSelection' does not contain a definition for 'OnlyForProvidingResource'
+//   private void GetWaitingList()  --  CS0117: 'WaitingListDataSelection' does not contain a definition for 'OnlyForProvidingResource'; then the service's GetGhostBookingDynamic named argument showPatientAccompanyingPerson (the built fetch of the same ghost bookings takes onlyActivePatients): both of another version, told nowhere
 //   private void gridWaitingList_InitializeRow(object sender, InitializeRowEventArgs e)  --  CS0246: The type or namespace name 'GridItemBase' could not be found (are you missing a using directive or an assembly reference?)
 //   private void ActorChanged(object sender, OpusCustomerChangedEventArgs e)  --  CS0117: 'OpusCountry' does not contain a definition for 'Qatar'
 using System;

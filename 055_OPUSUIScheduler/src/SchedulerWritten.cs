@@ -233,3 +233,13 @@ namespace OPUS.UI.Scheduler
         DurationSplitPreblock = (byte)OPUS.Main.PlannerSettings.WebBookingPreBlockDefaultLength
     }
 }
+
+namespace OPUS.UI.Scheduler
+{
+    // SchedulerUI.ToolBar_ButtonClick's print button: what the printout covers; the one target it names is the employee's
+    // shown days.
+    public enum PrintTarget
+    {
+        Employee
+    }
+}

@@ -6,8 +6,6 @@ namespace OPUS.UI.Scheduler
     {
         private void WaitingHandlers_frmAppointments_Designer()
         {
-            // frmAppointments.Designer.cs line 84
-            this.ultraGrid1.MouseDoubleClick += new System.Windows.Forms.MouseEventHandler(this.ultraGrid1_MouseDoubleClick);
             // frmAppointments.Designer.cs line 85
             this.ultraGrid1.MouseDown += new System.Windows.Forms.MouseEventHandler(this.ultraGrid1_MouseDown);
             // frmAppointments.Designer.cs line 166

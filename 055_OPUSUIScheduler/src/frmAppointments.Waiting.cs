@@ -52,7 +52,7 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        // waits for: CS0117: 'BookingDataSelection' does not contain a definition for 'Breaktime_BookingTypeCode_DynamicData'; UIScheduler.ConvertDataToBookings/OpenBooking/DeleteBooking (UIScheduler's waiting pieces)
+        // waits for: PrintAppmtCard (below: another version's MinorApplicationType.Digitalrøntgen, eReportTextType, PrintType.A4_RECEIPT)
         private void ultraGrid1_MouseDown(object sender, MouseEventArgs e)
         {
             if (e.Button == MouseButtons.Right)
@@ -172,56 +172,6 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        // waits for: CS0117: 'BookingDataSelection' does not contain a definition for 'Breaktime_BookingTypeCode_DynamicData'; UIScheduler.ConvertDataToBookings/OpenBooking (UIScheduler's waiting pieces)
-        private void ultraGrid1_MouseDoubleClick(object sender, MouseEventArgs e)
-        {
-            UltraGrid grid = sender as UltraGrid;
-            UIElement hoverUIElement = grid.DisplayLayout.UIElement.LastElementEntered;
-
-            RowUIElement hoverRowUIElement = null;
-
-            if (hoverUIElement != null)
-            {
-                if (hoverUIElement is RowUIElement)
-                {
-                    hoverRowUIElement = (RowUIElement) hoverUIElement;
-                }
-                else
-                {
-                    hoverRowUIElement = (RowUIElement) hoverUIElement.GetAncestor(typeof (RowUIElement));
-                }
-            }
-
-            if (hoverRowUIElement == null)
-            {
-                return;
-            }
-
-            UltraGridRow ugr = (UltraGridRow) hoverRowUIElement.GetContext(typeof (UltraGridRow));
-
-            if(ugr == null)
-            {
-                return;
-            }
-            Point p = grid.PointToClient(MousePosition);
-
-            if (hoverUIElement.AdjustableElementFromPoint(p) != null)
-            {
-                return;
-            }
-
-            if (ugr.Band.Index == 0)
-            {
-                DataSet ds = OpusGlobal.Instance().SchedulerWebService.GetBookingDynamicById(BookingDataSelection.Breaktime_BookingTypeCode_DynamicData,
-                    Convert.ToInt32(ugr.Cells["BookingID"].Value));
-
-                TimeSlots bookings = _objUI.ConvertDataToBookings(ds, null, true, true, false, false, this);
-
-                _objUI.DoFindBooking(this, new OpusFindBookingEventArgs((Booking) bookings[0]));
-                Close();
-            }
-        }
-
         // waits for: CS0246: The type or namespace name 'rptAppointments' could not be found (are you missing a using directive or an assembly reference?)
         private void PrintOut()
         {
@@ -238,7 +188,7 @@ namespace OPUS.UI.Scheduler
             PrintUI.PrintReport(new rptAppointments(_dataSet, chkFrom.Checked, chkTo.Checked, false, chkAppointmentText.Checked, true, false), PrintType.A4_PORTRAIT);
         }
 
-        // waits for: CS0246: The type or namespace name 'rptMiniAppmtCard' could not be found (are you missing a using directive or an assembly reference?)
+        // waits for: CS0117: 'MinorApplicationType' does not contain a definition for 'Digitalrøntgen' (then eReportTextType, PrintType.A4_RECEIPT)
         private void PrintAppmtCard(ref UltraGridRow ugr)
         {
             OpusGlobal og = OpusGlobal.Instance();
@@ -293,7 +243,7 @@ namespace OPUS.UI.Scheduler
             }
         }
 
-        // waits for: CS0246: The type or namespace name 'rptMiniAppmtCard' could not be found (are you missing a using directive or an assembly reference?)
+        // waits for: CS0117: 'MinorApplicationType' does not contain a definition for 'Digitalrøntgen' (then eReportTextType, PrintType.A4_RECEIPT)
         private void PatientPrintOut()
         {
             OpusGlobal og = OpusGlobal.Instance();

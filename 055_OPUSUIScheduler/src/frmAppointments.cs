@@ -759,5 +759,54 @@ namespace OPUS.UI.Scheduler
             mnuPrint.Text = Properties.Resources.frmScheduler_mnuPrint_Text;
             cmdPatientPrintout.Text = Properties.Resources.frmAppointments_cmdPatientPrintout_Text; //"Patientudskrift";
         }
+
+        private void ultraGrid1_MouseDoubleClick(object sender, MouseEventArgs e)
+        {
+            UltraGrid grid = sender as UltraGrid;
+            UIElement hoverUIElement = grid.DisplayLayout.UIElement.LastElementEntered;
+
+            RowUIElement hoverRowUIElement = null;
+
+            if (hoverUIElement != null)
+            {
+                if (hoverUIElement is RowUIElement)
+                {
+                    hoverRowUIElement = (RowUIElement) hoverUIElement;
+                }
+                else
+                {
+                    hoverRowUIElement = (RowUIElement) hoverUIElement.GetAncestor(typeof (RowUIElement));
+                }
+            }
+
+            if (hoverRowUIElement == null)
+            {
+                return;
+            }
+
+            UltraGridRow ugr = (UltraGridRow) hoverRowUIElement.GetContext(typeof (UltraGridRow));
+
+            if(ugr == null)
+            {
+                return;
+            }
+            Point p = grid.PointToClient(MousePosition);
+
+            if (hoverUIElement.AdjustableElementFromPoint(p) != null)
+            {
+                return;
+            }
+
+            if (ugr.Band.Index == 0)
+            {
+                DataSet ds = OpusGlobal.Instance().SchedulerWebService.GetBookingDynamicById(BookingDataSelection.Breaktime_BookingTypeCode_DynamicData,
+                    Convert.ToInt32(ugr.Cells["BookingID"].Value));
+
+                TimeSlots bookings = _objUI.ConvertDataToBookings(ds, null, true, true, false, false, this);
+
+                _objUI.DoFindBooking(this, new OpusFindBookingEventArgs((Booking) bookings[0]));
+                Close();
+            }
+        }
     }
 }

@@ -35,6 +35,9 @@ namespace OPUS.Main
         // 055's SchedulerUI: the scheduled staff time (a selection opens a new working period), the working-hours view.
         ResourceWeekView = WorkingHours,
         // 055's SchedulerUI creates preblocks in work-schedule mode in the working-hours view under this name.
-        WorkSchedule = WorkingHours
+        WorkSchedule = WorkingHours,
+        // 055's SchedulerUI.ToolBar_ButtonClick: the schema button's time-schema view, named beside SchedulerWorkingHours,
+        // is the working-hours view (the schema batches' working periods).
+        SchedulerTimeschema = WorkingHours
     }
 }

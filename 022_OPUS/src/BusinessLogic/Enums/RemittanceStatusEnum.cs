@@ -19,6 +19,9 @@ namespace OPUS.BusinessLogic
         CREATED_NOT_SEND = 13,
         REFUSED = 14,
         QUEUED = 15,
-        ALLOCATED = 16
+        ALLOCATED = 16,
+        // new: 055's SchedulerUI.OpenNewBooking marks the patient's received referral resolved once a booking on or after
+        // its date is made (the status is stored by name; 17 is the next free number)
+        Resolved = 17
     }
 }

@@ -30,6 +30,10 @@ namespace OPUS.Data.Scheduler
         CUSTOMER = Patient,
         JOURNAL = Treatment,
         // 055's SchedulerUI.printFromTo fetches the bookings to print with their patients under this name.
-        CustomerProperties = Patient
+        CustomerProperties = Patient,
+        // 055's SchedulerUI.ToolBar_ButtonClick fetches the bookings to print with every table under this name.
+        All = All_,
+        // 055's frmAppointments opens a listed booking (ConvertDataToBookings) with the data the book loads its bookings with.
+        Breaktime_BookingTypeCode_DynamicData = All_
     }
 }

@@ -10,6 +10,8 @@ namespace OPUS.Data.Scheduler
         // 055's appointment book asks for the basic data: the rows alone, no selection added.
         BasicData = None,
         Period = 1,
-        Treatment = 2
+        Treatment = 2,
+        // 055's UIScheduler.AssignBookingModel reads a booking model with its model periods alone: the Period selection.
+        BookingModelWithModelPeriodsOnly = Period
     }
 }
