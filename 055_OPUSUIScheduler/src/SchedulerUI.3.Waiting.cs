@@ -2,7 +2,6 @@
 // Moved unchanged from SchedulerUI.3.cs; each member with its first error:
 //   private string GetDeliveryTypeDescription(DeliveryMessageType deliveryMessageType)  --  CS0117: 'DeliveryMessageType' does not contain a definition for 'PrintInProcess'
 //   private void DeleteSMSPatientWithoutCustomerNo(Booking booking)  --  CS0117: 'SMS_Type' does not contain a definition for 'PatientReminder'
-//   private void SalesOfferSms(object sender, EventArgs e)  --  CS0117: 'SMS_State' does not contain a definition for 'Error'
 //   private void UpdateQuickCallSystemBooking(int ghostBookingId, long newBookingID)  --  CS0117: 'BookingDataSelection' does not contain a definition for 'SchedulerBooking'
 using System;
 using System.Collections.Generic;
@@ -128,61 +127,6 @@ namespace OPUS.UI.Scheduler
                     }
                 }
             }
-        }
-
-        /// <summary>
-        /// Creates a waiting sales-offer SMS for the selected time slot, which must be a Booking or
-        /// the cast throws. Nothing is created when the SMS service test fails or its state is not
-        /// OK for the active business.
-        /// </summary>
-        private void SalesOfferSms(object sender, EventArgs e)
-        {
-            SMS sms = new SMS();
-            if (sms.TestSMS() == SMS_State.Error || !sms.IsServiceStateOK(OpusGlobal.Instance().ActiveBusiness.ActorID, true))
-            {
-                UserMessage.ShowError(frmScheduler, Properties.Resources.frmScheduler_msgSmsServiceNotDefinedOrErrorState);
-                return;
-            }
-
-            // This DataSet is used only as the container handed to UpdateSMS. The message is tied
-            // to the booking through SMSBookingID below.
-            DataSet dataSet = sms.GetSMSByBookingID(-1);
-            Booking booking = (Booking)_selectedTimeSlot;
-            DateTime startTime = DateTime.Now;
-            DateTime endTime;
-            decimal referenceAmount;
-            // If the booking has already ended, the window runs from now to now with reference
-            // amount 0.01. Otherwise it is the booking's own start and end with amount 0.
-            if (startTime > booking.EndDate)
-            {
-                endTime = startTime;
-                referenceAmount = 0.01M;
-            }
-            else
-            {
-                startTime = booking.Date;
-                endTime = booking.EndDate;
-                referenceAmount = 0;
-            }
-
-            var dataSMS = sms.SetupSMS(SMS_Type.SalesOffer, booking.Patient.ActorID, booking.RespEmployeeID,
-                booking.BusinessID, startTime, endTime, referenceAmount, 0);
-
-            // Without a text nothing is saved and HasSalesOfferSms keeps its value.
-            if (dataSMS == null || string.IsNullOrWhiteSpace(dataSMS.SMSText))
-            {
-                UserMessage.ShowError(OPUS.UI.Main.Properties.Resources.ResText_NoSMSTexts);
-                return;
-            }
-
-            dataSMS.SMSDirty = false;
-            dataSMS.SMSBookingID = booking.BookingID;
-            dataSMS.SMSStatus = SMS_Status.Waiting;
-            sms.UpdateSMS(dataSet, dataSMS);
-
-            // This is set only after UpdateSMS returns, so a save that throws leaves the flag
-            // unchanged.
-            booking.HasSalesOfferSms = true;
         }
 
         /// <summary>

@@ -20,7 +20,6 @@ namespace OPUS.UI.Scheduler
             f.GridSelectionChanged += GridSelectionChanged;
             f.DoubleClickInGridArea += DoubleClickInGridArea;
             f.CreateOrDeleteThankYouForVisitingSms += CreateOrDeleteThankYouForVisitingSms;
-            f.SalesOfferSms += SalesOfferSms;
             f.EditPreDef += EditPreDef_Click;
             f.PrintAbsentee += PrintAbsentee;
             f.SearchFreeBlock += SearchFreeBlock;

@@ -133,6 +133,7 @@ namespace OPUS.UI.Scheduler
         {
             frmScheduler f = frmScheduler;
             f.PopupTimeMenu += PopupTimeMenu;
+            f.SalesOfferSms += SalesOfferSms;
             f.MouseUpInGridArea += MouseUpInGridArea;
             f.Calendar_Leave += Calendar_Leave;
             f.RepeatBooking += RepeatBooking;

@@ -120,7 +120,10 @@ namespace OPUS.Main
         SMS_Ok = Active,
         Ready = Active,
         // 055's SchedulerUI rebuilds a resized booking's reminders while the SMS service is online: the active state.
-        SMSonline = Active
+        SMSonline = Active,
+        // 055's SchedulerUI.SalesOfferSms: the SMS test's failing answer ("SMS service not defined or in error state"),
+        // which 032's TestSMS gives as Blocked.
+        Error = Blocked
     }
 
     /// <summary>
