@@ -360,4 +360,110 @@ Partial Public Class Journal
 
         UpdateBehForm = False
     End Sub
+
+    ''' <summary>
+    ''' Only Kode 12101 (frm_TraumeD) and 24401 (frm_TraumeU) open a dialog; any other code opens
+    ''' nothing.
+    ''' </summary>
+    Private Sub Start_Traume(ByRef Kode As Short)
+        On Error Resume Next
+
+        Dim rstTraume As New ADODB.Recordset
+        Dim strSQL As String = ""
+        Dim strTraumeTekst As String = ""
+        Dim iRC As Short
+
+        ' Rows are sorted by Dato ascending, so MoveLast lands on the newest entry, whose RefTBID
+        ' is passed on.
+        strSQL = "Select * From Journal Where Kode=" & CStr(Kode) & " And PID=" & GLBPID & " Order By Dato;"
+        rstTraume.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+        If Not rstTraume.EOF Then
+            If Kode = 12101 Then
+                strTraumeTekst = LoadResString(3996)
+            ElseIf Kode = 24401 Then
+                strTraumeTekst = LoadResString(3997)
+            End If
+
+            rstTraume.MoveLast()
+
+            If rstTraume.RecordCount = 1 Then
+                If UserMessage.ShowWarningQuestion(Me, LoadResString(3998) & " " & strTraumeTekst & " " & LoadResString(3999) & vbCrLf & vbCrLf & LoadResString(4000)) = DialogResult.Yes Then
+                    ' Requery and MoveLast re-read the rows before RefTBID is taken.
+                    rstTraume.Requery()
+                    rstTraume.MoveLast()
+                    If Kode = 12101 Then
+                        Dim frmTraume As New frm_TraumeD
+
+                        frmTraume.ID = CInt(rstTraume("RefTBID").Value)
+                        frmTraume.ShowDialog()
+                    ElseIf Kode = 24401 Then
+                        Dim frmTraume As New frm_TraumeU
+
+                        frmTraume.ID = CInt(rstTraume("RefTBID").Value)
+                        frmTraume.Juster = True
+                        frmTraume.ShowDialog()
+                    End If
+
+                Else
+                    If Kode = 12101 Then
+                        Dim frmTraume As New frm_TraumeD
+
+                        ' ID 0 is passed instead of an existing RefTBID.
+                        frmTraume.ID = 0
+                        frmTraume.ShowDialog()
+                    ElseIf Kode = 24401 Then
+                        Dim frmTraume As New frm_TraumeU
+
+                        frmTraume.ID = 0
+                        frmTraume.Juster = True
+                        frmTraume.ShowDialog()
+                    End If
+                End If
+            ElseIf rstTraume.RecordCount > 1 Then
+                iRC = CShort(UserMessage.ShowWarningQuestion(Me, LoadResString(4001) & " " & strTraumeTekst & " " & LoadResString(4002) & vbCrLf & LoadResString(4003) & vbCrLf & vbCrLf & LoadResString(4004) & vbCrLf & LoadResString(4005)))
+                ' 6 and 7 are the numeric values of DialogResult.Yes and DialogResult.No. Any
+                ' other answer opens no dialog.
+                If iRC = 6 Then
+                    If Kode = 12101 Then
+                        Dim frmTraume As New frm_TraumeD
+
+                        frmTraume.ID = CInt(rstTraume("RefTBID").Value)
+                        frmTraume.ShowDialog()
+                    ElseIf Kode = 24401 Then
+                        Dim frmTraume As New frm_TraumeU
+
+                        frmTraume.ID = CInt(rstTraume("RefTBID").Value)
+                        frmTraume.Juster = True
+                        frmTraume.ShowDialog()
+                    End If
+                ElseIf iRC = 7 Then
+                    If Kode = 12101 Then
+                        Dim frmTraume As New frm_TraumeD
+
+                        frmTraume.ID = 0
+                        frmTraume.ShowDialog()
+                    ElseIf Kode = 24401 Then
+                        Dim frmTraume As New frm_TraumeU
+
+                        frmTraume.ID = 0
+                        frmTraume.Juster = True
+                        frmTraume.ShowDialog()
+                    End If
+                End If
+            End If
+        Else
+            If Kode = 12101 Then
+                Dim frmTraume As New frm_TraumeD
+
+                frmTraume.ID = 0
+                frmTraume.ShowDialog()
+            ElseIf Kode = 24401 Then
+                Dim frmTraume As New frm_TraumeU
+
+                frmTraume.ID = 0
+                frmTraume.ShowDialog()
+            End If
+        End If
+    End Sub
 End Class

@@ -565,4 +565,39 @@ Partial Public Class Journal
     Friend Sub mnuPrintDialogue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDialogue.Click
         PrintElectronicDialogue()
     End Sub
+
+#Region "Sick-leave form and Swedish pre-requests of the print menus (s7-S: frm_NAV0807, frmSERequest build)"
+    ' The sick-leave form of the row (22910; RefTBID, CodeX 2019 for the 2019 form) opened again, as the print menu's
+    ' mnuNav0807 opens a new one, through Norsk.StartNAV0807 (frm_NAV0807, frm_NAV0807_2019).
+    Friend Sub mnuGetNAV0807_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetNAV0807.Click
+        Norsk.StartNAV0807(DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value), DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value))
+    End Sub
+    Friend Sub mnuGetNAV0807_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetNAV0807.Popup
+        mnuGetNAV0807_Click(eventSender, eventArgs)
+    End Sub
+
+    ' A new Swedish pre-request (planned print menu), through Svensk.StartPreRequest (frmSERequest).
+    Friend Sub mnuPreRequest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPreRequest.Click
+        Svensk.StartPreRequest()
+    End Sub
+    Friend Sub mnuPreRequest_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPreRequest.Popup
+        mnuPreRequest_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The row's pre-request (RefTBID) opened again as frmHenvList's pre-request list opens it: a 200807 claim in the TVR2008
+    ' window, others in frmSERequest, as a recall when registered on an earlier day or by another clinic, through
+    ' Svensk.StartPreRequest.
+    Friend Sub mnuGetPreRequest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetPreRequest.Click
+        Dim id As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        Dim bRecallFHP As Boolean = (CDate(objJr.rs.Fields("Dato").Value).Date <> Date.Today) Or (DataKonv.IkkeNullTall(objJr.rs.Fields("RID").Value) <> pubCID)
+        If DataKonv.IkkeNullTall(objJr.rs.Fields("InsuranceSystem").Value) = 200807 Then
+            OpusGlobal.Instance.OpenTVR2008(Nothing, New OpusTVR2008EventArgs(id, New PatientHandler(GLBPID), 3))
+        Else
+            Svensk.StartPreRequest(bRecallFHP, id, "")
+        End If
+    End Sub
+    Friend Sub mnuGetPreRequest_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGetPreRequest.Popup
+        mnuGetPreRequest_Click(eventSender, eventArgs)
+    End Sub
+#End Region
 End Class

@@ -6337,22 +6337,6 @@ Partial Public Class Journal
 		f.Show()
 	End Sub
 
-    ' From Journal.frm.3.vb; waits for: 'SetStatusPerio' is not declared. It may be inaccessible due to its protection level.
-	Friend Sub mPerioReg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mPerioReg.Click
-        ' ModifierKeys is compared for equality. Only Ctrl alone or Shift alone changes the
-        ' status, and Ctrl+Shift does neither.
-        If System.Windows.Forms.Control.ModifierKeys = System.Windows.Forms.Keys.Control Then
-            ' The status change runs before the record is opened, so the form opens on the changed
-            ' status.
-            SetStatusPerio((DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)), clsPerio.EnumStatusType.opStatusRollback)
-        ElseIf System.Windows.Forms.Control.ModifierKeys = System.Windows.Forms.Keys.Shift Then
-            SetStatusPerio((DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)), clsPerio.EnumStatusType.opStatusNormal)
-        End If
-        ' Unlike the calls above, RefTBID is not passed through IkkeNullTall. A Null value fails
-        ' the conversion to the Integer parameter.
-        OpenPerioEpicrisis(objJr.rs.Fields("RefTBID").Value)
-    End Sub
-
     ' From Journal.frm.3.vb; waits for: 'CreateImplantPrintout' is not a member of 'DynamicPrintouts'.
 	''' <summary>
 	''' This menu has no Popup handler, so only a click posts the request. The printout is opened by
@@ -7564,10 +7548,6 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From JournalProcedures.vb; waits for: 'StartNAV0807' is not a member of 'Norsk'.
-    Private Sub mnuNav0807_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNav0807.Click
-        Call Norsk.StartNAV0807(0, 2019)
-    End Sub
     ' From JournalProcedures.vb; waits for: 'mSurgeryEpicrisis_Click' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Only F2 is handled; other keys are ignored.
@@ -7940,10 +7920,6 @@ Partial Public Class Journal
         OpenReceivedReferal()
     End Sub
 
-    ' From Journal.frm.3.vb; waits for: 'mPerioReg_Click' is not declared. It may be inaccessible due to its protection level.
-	Friend Sub mPerioReg_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mPerioReg.Popup
-		mPerioReg_Click(eventSender, eventArgs)
-	End Sub
     ' From Journal.frm.3.vb; waits for: 'mVivJrTxt_Click' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub mVivJrTxt_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mVivJrTxt.Popup
 		mVivJrTxt_Click(eventSender, eventArgs)

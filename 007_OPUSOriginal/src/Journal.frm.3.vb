@@ -341,5 +341,24 @@ Partial Public Class Journal
         Dim immediateAnamnesis = False
         StartPerio(True, refTBID, Nothing, immediateAnamnesis, True, False, Nothing)
     End Sub
+
+	Friend Sub mPerioReg_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mPerioReg.Popup
+		mPerioReg_Click(eventSender, eventArgs)
+	End Sub
+
+	Friend Sub mPerioReg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mPerioReg.Click
+        ' ModifierKeys is compared for equality. Only Ctrl alone or Shift alone changes the
+        ' status, and Ctrl+Shift does neither.
+        If System.Windows.Forms.Control.ModifierKeys = System.Windows.Forms.Keys.Control Then
+            ' The status change runs before the record is opened, so the form opens on the changed
+            ' status.
+            SetStatusPerio((DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)), clsPerio.EnumStatusType.opStatusRollback)
+        ElseIf System.Windows.Forms.Control.ModifierKeys = System.Windows.Forms.Keys.Shift Then
+            SetStatusPerio((DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)), clsPerio.EnumStatusType.opStatusNormal)
+        End If
+        ' Unlike the calls above, RefTBID is not passed through IkkeNullTall. A Null value fails
+        ' the conversion to the Integer parameter.
+        OpenPerioEpicrisis(objJr.rs.Fields("RefTBID").Value)
+    End Sub
 End Class
 #End If

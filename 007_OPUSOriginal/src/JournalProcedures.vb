@@ -498,4 +498,8 @@ Partial Public Class Journal
         End If
     End Sub
 
+
+    Private Sub mnuNav0807_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNav0807.Click
+        Call Norsk.StartNAV0807(0, 2019)
+    End Sub
 End Class
