@@ -6,6 +6,13 @@ Option Explicit On
 ' (frmMottaHenvisning), the remittance and dialogue members (RemittanceFormModesEnum, DialogueStatusEnum members),
 ' and frm_rptJournal (stands nowhere).
 ' Re-checked s6-e4 (UpgradeSupport.CheckPassword builds now): each handler waits for InitNyJrLn, VelgFraBase, RefreshAfterNewLine (VisTenner), MotEpikrise_Click, OpenReceivedReferal, the remittance/dialogue members, cmdStart_Action, ResizeXrayPanel, ShowRightClickMenu or frm_rptJournal.
+' Re-checked s7-S (frm_NAV0807 and frmSERequest build: the NAV0807 and pre-request handlers moved to Journal.Events.vb):
+' the rest wait for InitNyJrLn ('EArchiveFunctions' of 032), VelgFraBase and RefreshAfterNewLine (VisTenner), MotEpikrise_Click/
+' OpenReceivedReferal (frmMottaHenvisning), JournalM_Click (frm_rptJournal), cmdStart_Action ('RecordGroup' first), ResizeXrayPanel
+' (ShowImageList), ShowRightClickMenu (Permission.ElderixDoChangeJournal), ShowRemittanceHalsonet/ShowRemittanceResponse/CancelRemittance/
+' ShowElectronicDialogue (RemittanceFormModesEnum.CreateNewFromAuto, RemittanceResponseFormModesEnum.MultipleRemittancesResponse,
+' Enums.JournalSubtypeEnum, DialogueStatusEnum.ResponseIsSentInBolk), mnuPrintAll_Click (Norsk.NoPrintAll) or mnuPrintDKDFG_Click
+' (frmDKDiagnostic.PrintDiagnostic).
 Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase

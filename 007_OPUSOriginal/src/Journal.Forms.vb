@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: Journal members moved unchanged out of their pieces; they wait for the forms/reports each names (left out or standing nowhere; issues 14, 15).
+' Re-checked s7-S after s7's forms came in (Start_Traume moved back to Journal.4.vb, frm_TraumeU/D build); each member's comment gives its current first error.
 Imports ADODB
 Imports ActiveReports
 Imports ActiveReports.Chart
@@ -153,7 +154,7 @@ Partial Public Class Journal
         DeselectGridRows()
     End Sub
 
-    ' From Journal.6.vb; waits for: Type 'frmOpJour' is not defined.
+    ' From Journal.6.vb; waits for: 'RecordGroup' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Handles every button in the cmdStart control array; the array index picks the action.
     ''' After most actions the buttons are refreshed when a patient is loaded, and

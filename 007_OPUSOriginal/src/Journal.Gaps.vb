@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: Journal members moved unchanged out of their pieces; each waits for what its comment names (standing nowhere or left out of its part).
+' Re-checked s7-S after s7's forms came in (mPerioReg_Click/_Popup and mnuNav0807_Click moved back to Journal.frm.3.vb and JournalProcedures.vb); each member's comment gives its current first error.
 Imports ADODB
 Imports ActiveReports
 Imports ActiveReports.Chart
@@ -1647,7 +1648,7 @@ Partial Public Class Journal
         If bUseJusterHori Then cols2Button.Enabled = iJaNei_
     End Sub
 
-    ' From Journal.12.vb; waits for: Type 'Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter' is not defined.
+    ' From Journal.12.vb; waits for: 'CodeOk' is not a member of 'EprescriptionErrorCode'.
     Private Function GetEPrescriptionsInUse() As List(Of Prescription)
         Dim ePrescriptionController As New BusinessLogic.Controllers.EprescriptionController(New Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter())
         Dim response As ReadProductsInUseResponse
@@ -3326,7 +3327,7 @@ Partial Public Class Journal
         End If
     End Function
 
-    ' From Journal.18.vb; waits for: 'SetAllMenuesVisibleFalse' is not declared. It may be inaccessible due to its protection level.
+    ' From Journal.18.vb; waits for: Type 'frmEndreJrTxt' is not defined.
     ''' <summary>
     ''' Builds the row menu from the record state, shows it, and then acts on the choice that the
     ''' menu handlers leave in GLBLong.
@@ -3603,7 +3604,7 @@ Partial Public Class Journal
         MessageBroker.Instance.PostMessage(Me, eventArg2, MessageQueues.General)
     End Sub
 
-    ' From Journal.19.vb; waits for: Type 'BusinessLogic.ServiceEQulan.eQulanOpusPortTypeClient' is not defined.
+    ' From Journal.19.vb; waits for: 'eQulanLogin' is not declared. It may be inaccessible due to its protection level.
     Private Sub mnuEQulanOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim eQulanService As New BusinessLogic.ServiceEQulan.eQulanOpusPortTypeClient()
@@ -3630,7 +3631,7 @@ Partial Public Class Journal
         End Try
     End Sub
 
-    ' From Journal.19.vb; waits for: Type 'BusinessLogic.ServiceEQulan.eQulanOpusPortTypeClient' is not defined.
+    ' From Journal.19.vb; waits for: 'eQulanLogin' is not declared. It may be inaccessible due to its protection level.
     Private Sub mnuEqulanPatient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Try
@@ -4079,7 +4080,7 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From Journal.20.vb; waits for: Type 'BusinessLogic.Controllers.SveaFinansController' is not defined.
+    ' From Journal.20.vb; waits for: 'UtgK' is not declared. It may be inaccessible due to its protection level.
     Private Sub mnuChangeEHFReference_Click(sender As System.Object, e As System.EventArgs)
 
         Dim journalID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)
@@ -4176,7 +4177,7 @@ Partial Public Class Journal
         End If
     End Sub
 
-    ' From Journal.5.vb; waits for: 'StartKjeveOrt' is not declared. It may be inaccessible due to its protection level.
+    ' From Journal.5.vb; waits for: 'All' is not a member of 'DisplayMode'.
 	Private Sub cmdKjOrt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdKjOrt5.MouseUp, cmdKjOrt4.MouseUp, cmdKjOrt3.MouseUp, cmdKjOrt2.MouseUp, cmdKjOrt1.MouseUp, cmdKjOrt0.MouseUp, cmdKjOrt20.MouseUp, cmdKjOrt6.MouseUp, cmdKjOrt14.MouseUp, cmdKjOrt19.MouseUp, cmdKjOrt17.MouseUp, cmdKjOrt18.MouseUp, cmdKjOrt16.MouseUp, cmdKjOrt15.MouseUp, cmdKjOrt13.MouseUp, cmdKjOrt12.MouseUp, cmdKjOrt11.MouseUp, cmdKjOrt21.MouseUp, cmdKjOrt10.MouseUp, cmdKjOrt9.MouseUp, cmdKjOrt8.MouseUp, cmdKjOrt7.MouseUp
 		
 		Dim eventArgs2 As MouseEventArgs
@@ -4364,7 +4365,7 @@ Partial Public Class Journal
 		End If
 	End Sub
 
-    ' From Journal.7.vb; waits for: 'modDansk' is not declared. It may be inaccessible due to its protection level.
+    ' From Journal.7.vb; waits for: 'DKCheckPricesSFUdanmark' is not a member of 'modDansk'.
     ''' <summary>
     ''' Hides journal line recordID and inserts a completed copy in one transaction, then may ask to
     ''' update the patient's recall. Returns -1 when the Danish price check rejects the line,
@@ -6265,7 +6266,7 @@ Partial Public Class Journal
 		End If
 	End Sub
 
-    ' From Journal.frm.3.vb; waits for: 'CheckPassword' is not a member of 'UpgradeSupport'.
+    ' From Journal.frm.3.vb; waits for: 'VelgFraBase' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Signs every unsigned entry of the current patient that the logged-in worker owns, after a
     ''' write-access check and a yes/no confirmation. Entries owned by other workers, or whose
@@ -6358,7 +6359,7 @@ Partial Public Class Journal
 		BusinessLogic.Coordinators.MessageBroker.Instance.PostMessage(Me, e, BusinessLogic.Coordinators.MessageQueues.OpenView)
 	End Sub
 
-    ' From Journal.frm.4.vb; waits for: Type 'BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra.SjukraService' is not defined.
+    ' From Journal.frm.4.vb; waits for: 'NeedsNoSjukraAdjustment' is not a member of 'modIslandsk'.
     Private Sub ValidateIsCompensation()
 
         Dim opg As OpusGlobal = OpusGlobal.Instance()
@@ -6426,7 +6427,7 @@ Partial Public Class Journal
         End If
     End Sub
 
-    ' From Journal.frm.vb; waits for: 'GetShortText' is not declared. It may be inaccessible due to its protection level.
+    ' From Journal.frm.vb; waits for: 'GetInvoiceRowFromID' is not a member of 'InvoiceExportController'.
     ''' <summary>
     ''' Deletes or cancels the current row of objJr.rs. Each check either exits without touching the
     ''' row or leaves bDeleteRow set. The final block then deletes the row (True) or cancels it with
@@ -7649,7 +7650,7 @@ Partial Public Class Journal
         End Try
     End Sub
 
-    ' From RALLAVIK/Original/Journal.2.vb; waits for: Type 'SurfaceCollection2' is not defined.
+    ' From RALLAVIK/Original/Journal.2.vb; waits for: Too many arguments to 'Private Sub JournalStatus1_TreatmentSelected(sender As Object, e As Integer())'.
     Private Sub macroMenu_Click(ByVal treatmentData As List(Of MacroTreatmentData))
 
         diagnoseCheckedForMacro = False
