@@ -299,4 +299,18 @@ Partial Friend Class InngGiro2
         DisableSveaFinansExport()
     End Sub
 
+
+    Private Function GetBlidsAccordingToLicenseProfile() As List(Of Integer)
+        Dim businessIdList As New List(Of Integer)
+        If GlbExportInvoicePerOrganisationLicense Then
+            businessIdList = InvoiceExport.GetExportingBlids(pubEID)
+            ' The warning does not stop the caller, which goes on with an empty id list.
+            If businessIdList.Count < 1 Then
+                UserMessage.ShowWarning(Me, LoadResString("strWarningNoActiveOrganisation"))
+            End If
+        ElseIf GlbExportInvoicePerBusinessLicense Then
+            businessIdList.Add(pubCID)
+        End If
+        Return businessIdList
+     End Function
 End Class

@@ -4,12 +4,6 @@ Imports OPUS.UI.General
 Imports OPUS.Global
 
 Partial Module MainOpus
-    Public Sub StartDagsoppgjør()
-
-        'Open form
-        Call OpenMDIChild(New OPUS.Original.frmOmsetn)
-
-    End Sub
     Public Sub LagKvittering(ByVal jrID As Integer, ByVal Spes As Boolean, Optional ByVal kopia As Boolean = False, Optional ByVal bReceiptAgaintInvoice As Boolean = False)
         On Error GoTo ERR_
         Dim bMiniKvitteing As Boolean = False

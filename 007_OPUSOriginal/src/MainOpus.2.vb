@@ -135,4 +135,11 @@ Err_:
 
     End Sub
 
+
+    Public Sub StartDagsoppgjør()
+
+        'Open form
+        Call OpenMDIChild(New OPUS.Original.frmOmsetn)
+
+    End Sub
 End Module

@@ -16,29 +16,6 @@ Imports System.Drawing.Printing
 Imports System.Linq
 
 Partial Module MainOpus
-    Public Sub StartUtestående()
-
-        Dim dlg As New Utestående
-
-        dlg.Show()
-    End Sub
-
-    Public Sub StartNotatblokk()
-
-        Dim dlg As New Notatblokk
-
-        If GLBPID > 0 Then
-            PasVelg(GLBPID, False)
-        Else
-            UserMessage.ShowWarning(LoadResString(837)) 'Velg pasient først!
-            Exit Sub
-        End If
-
-        dlg.ShowDialog()
-
-        dlg = Nothing
-    End Sub
-
     Public Sub CheckExaminationInterval()
         Dim sSQL As String
 

@@ -326,4 +326,27 @@ Partial Public Module MainOpus
     Public Sub StartInngGiro()
         OpenMDIChild(New InngGiro2())
     End Sub
+
+    Public Sub StartUtestående()
+
+        Dim dlg As New Utestående
+
+        dlg.Show()
+    End Sub
+
+    Public Sub StartNotatblokk()
+
+        Dim dlg As New Notatblokk
+
+        If GLBPID > 0 Then
+            PasVelg(GLBPID, False)
+        Else
+            UserMessage.ShowWarning(LoadResString(837)) 'Velg pasient først!
+            Exit Sub
+        End If
+
+        dlg.ShowDialog()
+
+        dlg = Nothing
+    End Sub
 End Module

@@ -656,4 +656,28 @@ Partial Public Module Norsk
         Return retActorID
     End Function
 
+
+    Function Check_GyldigKombinasjon(ByVal _PID As Integer _
+                                  , ByVal _Takstnr As String _
+                                  , ByVal _Dato As String _
+                                  , ByVal _InsuranceSystem As OpusNInsuranceSystem _
+                                  , ByVal _Direkte As Boolean _
+                                  , ByVal _JournalID As Integer _
+                                  , Optional ByVal _NyReg As Boolean = False) As String
+
+        Dim myRuleEngine As New OPUS.Helfo.RuleEngine(AdoCon, pubCID, pubWID)
+
+        Return myRuleEngine.Check_GyldigKombinasjon(_PID, _Takstnr, _Dato, _InsuranceSystem, _Direkte, _JournalID, _NyReg)
+
+    End Function
+
+    Function Check_GyldigOppgjør(ByVal _TVRID As Integer _
+                              , ByVal _Direkte As Boolean) As String
+
+        ' Each call makes a new RuleEngine on the shared AdoCon with pubCID and pubWID.
+        Dim myRuleEngine As New OPUS.Helfo.RuleEngine(AdoCon, pubCID, pubWID)
+
+        Return myRuleEngine.Check_GyldigOppgjør(_TVRID, _Direkte)
+
+    End Function
 End Module

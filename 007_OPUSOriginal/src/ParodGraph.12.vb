@@ -351,4 +351,181 @@ ERR_Renamed:
 
 
 #End Region
+
+    ''' <summary>
+    ''' Redraws one pocket value for the selected tooth and cell, then redraws the graph for that
+    ''' jaw. Nothing happens when no cell is selected (intCurrentToothCell = 0).
+    ''' </summary>
+    Public Sub PaintPile2(ByVal varKeyascii As Object, ByVal strCompareData As String, ByVal bCompare As Boolean)
+        Dim IntervallInPixels As Single
+        Dim ValueInPixels As Single
+        Dim intTemp As Short
+        Dim bFound As Boolean
+
+        On Error GoTo ERR_Renamed
+        bAll = False
+
+        If intCurrentToothCell = 0 Then Exit Sub
+
+        Dim tempChild As clsCoordinates
+
+        Dim tempToothRow As clsGraphicToothRow = objGraphicTeeth.Item(intCurrentToothRow)
+        Dim tempTooth As clsGraphicTooth
+        Dim intToothCounter, intCellCounter As Short
+
+        For intToothCounter = 1 To 16
+            If bFound Then Exit For
+
+            tempTooth = tempToothRow.Item(intToothCounter)
+
+            ' Only teeth with status 0, 4, 5 or 6 take a value. For any other status the call does
+            ' nothing.
+            If (tempTooth.Status = 0 Or tempTooth.Status = 4 Or tempTooth.Status = 5 Or tempTooth.Status = 6) AndAlso tempTooth.ToothNumber = intCurrentToothNumber Then
+                For intCellCounter = 1 To tempTooth.Count
+                    If bFound Then Exit For
+
+                    tempChild = tempTooth.Item(intCellCounter)
+
+                    If tempChild.ExamineType = EnumExamine.opExPocket Then
+
+                        bFound = True
+                        ValueInPixels = tempChild.y2 - tempChild.y1
+                        ' Converts depth units to twips over a scale from ScaleStart to 12.
+                        ' Example: a band 1200 high with ScaleStart 0 gives 100 per unit.
+                        IntervallInPixels = ValueInPixels / (12 - ScaleStart)
+
+                        ' A space key means depth 0.
+                        If varKeyascii.ToString = " " Then varKeyascii = 0
+                        If strCompareData = "" Then
+                            intTemp = 0
+                        Else
+                            ' Val reads only a leading number, so text without one gives 0. A
+                            ' result beyond the Short range raises an error, which goes to the
+                            ' handler.
+                            intTemp = Val(strCompareData)
+                        End If
+
+                        CalcDeeps(tempChild.x1, _
+                                          tempChild.x2, _
+                                          tempChild.x3, _
+                                          tempChild.x4, _
+                                           tempChild.y1, _
+                                          tempChild.y2, _
+                                          ValueInPixels, _
+                                          intCurrentToothCell, _
+                                          varKeyascii, IntervallInPixels, bCompare, intTemp, _
+                                          intCurrentToothRow, _
+                                          intCurrentToothNumber)
+
+                        If intCurrentToothRow < 3 Then
+                            DrawToothUpperGraph(bCompare)
+                        Else
+                            DrawToothLowerGraph(bCompare)
+                        End If
+
+                    End If
+                Next
+            End If
+        Next
+
+        Exit Sub
+ERR_Renamed:
+        RaiseEvent ActiveXControlError(Me, New ActiveXControlErrorEventArgs("ParodGraphCtrl2", "PaintPile2", Err))
+    End Sub
+
+    ''' <summary>
+    ''' Draws every pocket value from flat arrays, then draws both graphs once at the end. strData
+    ''' and strCompare are read by one running index, starting at 0, in row order and then tooth
+    ''' order. They need an entry for every pocket cell of every tooth, skipped teeth included.
+    ''' </summary>
+    Public Sub PaintAllDeeps2(ByVal bCompare As Boolean, ByRef strData() As String, ByRef strCompare() As String)
+        Dim IntervallInPixels As Single
+        Dim ValueInPixels As Single
+        Dim tempChild As clsCoordinates
+        Dim tempTooth As clsGraphicTooth
+        Dim LNumberOfCells As Short
+        Dim LCellToCalc As Short
+        Dim TmpValue As Short
+        Dim tmpbool As Boolean
+        ' This local hides the public field of the same name, so the field is left unchanged.
+        Dim intCurrentToothRow As Short
+        Dim intCompareData As Short
+        Dim intSeq As Short
+        Dim intToothCounter As Short
+        Dim intCellCounter As Short
+
+        On Error GoTo ERR_Renamed
+
+        bAll = True
+
+        ' For Each reuses the class fields as loop variables. Afterwards they refer to the last
+        ' row and tooth.
+        For Each objGraphicToothRow In objGraphicTeeth
+            intCurrentToothRow = objGraphicToothRow.ToothRow
+            intToothCounter = 1
+
+            For Each objGraphicTooth In objGraphicToothRow
+                tmpbool = False
+                intCellCounter = 1
+                tempTooth = objGraphicTooth
+                If tempTooth.Status = 0 Or tempTooth.Status = 4 Or tempTooth.Status = 5 Or tempTooth.Status = 6 Then
+
+                    For intCellCounter = intCellCounter To tempTooth.Count
+                        If tmpbool Then Exit For
+
+                        tempChild = tempTooth.Item(intCellCounter)
+                        If tempChild.ExamineType = EnumExamine.opExPocket Then
+                            LNumberOfCells = GetNumberOfCells(CType(tempChild.ExamineType, clsGraphicTeeth.EnumExamineType))
+                            tmpbool = True
+                            For LCellToCalc = 1 To LNumberOfCells
+                                ValueInPixels = tempChild.y2 - tempChild.y1
+                                IntervallInPixels = ValueInPixels / (12 - ScaleStart)
+                                If strData(intSeq) = "" Then
+                                    TmpValue = 0
+                                Else
+                                    ' Option Strict Off converts the string implicitly.
+                                    ' Non-numeric text raises an error and stops the whole
+                                    ' repaint.
+                                    TmpValue = strData(intSeq)
+                                End If
+                                If strCompare(intSeq) = "" Then
+                                    intCompareData = 0
+                                Else
+                                    intCompareData = strCompare(intSeq)
+                                End If
+
+                                CalcDeeps(tempChild.x1, tempChild.x2, tempChild.x3, tempChild.x4, tempChild.y1, tempChild.y2, _
+                                    ValueInPixels, LCellToCalc, TmpValue, IntervallInPixels, bCompare, intCompareData, intCurrentToothRow, objGraphicTooth.ToothNumber)
+                                intSeq += 1
+
+                            Next
+                        End If
+                    Next
+
+                Else
+
+                    ' Teeth with any other status are not drawn. Their cells are still counted, so
+                    ' later teeth keep reading the right array entries.
+                    For intCellCounter = intCellCounter To tempTooth.Count
+                        If tmpbool Then Exit For
+
+                        tempChild = tempTooth.Item(intCellCounter)
+                        If tempChild.ExamineType = EnumExamine.opExPocket Then
+                            LNumberOfCells = GetNumberOfCells(CType(tempChild.ExamineType, clsGraphicTeeth.EnumExamineType))
+                            intSeq += LNumberOfCells
+                            tmpbool = True
+                        End If
+                    Next
+
+                End If
+
+                intToothCounter += 1
+            Next
+        Next
+
+        DrawToothGraphs(bCompare)
+        Exit Sub
+ERR_Renamed:
+        RaiseEvent ActiveXControlError(Me, New ActiveXControlErrorEventArgs("ParodGraphCtrl2", "PaintAllDeeps2", Err))
+    End Sub
 End Class

@@ -777,4 +777,37 @@ ErrHandler:
 
 #End Region
 
+
+    Private Sub DrawToothUpperGraph(ByVal showPreviousPocketValues As Boolean)
+        Dim gr As System.Drawing.Graphics
+
+        With _toothGraphUpperJaw
+            ' GraphArea receives the location converted by GraphUtils.TranslateToTwips, and
+            ' the stored field itself is not changed.
+            .GraphArea = GraphUtils.TranslateToTwips(_upperJawImageLocation)
+            .ShowPreviousPocketValues = showPreviousPocketValues
+            gr = Graphics.FromImage(picParod.Image)
+            _toothGraphUpperJaw.Paint(gr)
+        End With
+    End Sub
+
+    Private Sub DrawToothLowerGraph(ByVal showPreviousPocketValues As Boolean)
+        Dim gr As System.Drawing.Graphics
+
+        With _toothGraphLowerJaw
+            .GraphArea = GraphUtils.TranslateToTwips(_lowerJawImageLocation)
+            .ShowPreviousPocketValues = showPreviousPocketValues
+            gr = Graphics.FromImage(picParod.Image)
+            _toothGraphLowerJaw.Paint(gr)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The upper jaw is drawn before the lower jaw on the same image. Both need picParod.Image,
+    ''' which PaintGraphic2 sets, because Graphics.FromImage fails on Nothing.
+    ''' </summary>
+    Private Sub DrawToothGraphs(ByVal showPreviousPocketValues As Boolean)
+        DrawToothUpperGraph(showPreviousPocketValues)
+        DrawToothLowerGraph(showPreviousPocketValues)
+    End Sub
 End Class

@@ -3,15 +3,6 @@ Option Explicit On
 Imports OPUS.UI.General.PrintUI
 
 Partial Class Service
-    Public Function GetHELFOLinkSettings() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetHELFOLinkSettings
-        Try
-            Return New OPUS.Helfo.frm_Settings
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     ''' <summary>
     ''' The log form gets the shared connection and the current pubCID.
     ''' </summary>

@@ -112,4 +112,13 @@ ErrorHandler:
 
 
 
+
+    Public Function GetHELFOLinkSettings() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetHELFOLinkSettings
+        Try
+            Return New OPUS.Helfo.frm_Settings
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

@@ -128,28 +128,6 @@ ErrorHandler:
 
 
 
-    ''' <summary>
-    ''' Same form as GetOutstandingSurvey, switched into another view by the
-    ''' ShowClaimFK_FK65Plus_Patient flag.
-    ''' </summary>
-    Function GetClaimFK_FK65Plus_Patient() As Form Implements BusinessLogic.Interfaces.IClassicService.GetClaimFK_FK65Plus_Patient
-        Try
-            Return New Utestående With {.ShowClaimFK_FK65Plus_Patient = True}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetOutstandingSurvey(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetOutstandingSurvey
-        Try
-            Return New Utestående With {.IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
 
     ' s7-c: GetPaymentSurveyForm and GetTurnOverSurveyForm2 stand in Service.Screens.vb again (frmPaymentView and frmOmsetn2 build).
     ' s7-c: frmOmsetn and Utestående build now, but not their constructors (frmOmsetn.Waiting.vb: Entity.BILLING, Permission.SEARCH_MASTER_LICENSE, SettingType.SYSTEM and its SetPermissions' rights stand nowhere; Utest_ende.Waiting.vb: SetPermissions' Entity.Order, Permission.ItemApprove/ItemApprove_Link), and frmOmsetn's data load HentData stands nowhere: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient wait for those.

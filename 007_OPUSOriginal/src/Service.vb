@@ -899,4 +899,26 @@ ErrorHandler:
         Return GetCompensationSumTVR2008(ingKarens, karens)
     End Function
 
+
+    ''' <summary>
+    ''' Same form as GetOutstandingSurvey, switched into another view by the
+    ''' ShowClaimFK_FK65Plus_Patient flag.
+    ''' </summary>
+    Function GetClaimFK_FK65Plus_Patient() As Form Implements BusinessLogic.Interfaces.IClassicService.GetClaimFK_FK65Plus_Patient
+        Try
+            Return New Utestående With {.ShowClaimFK_FK65Plus_Patient = True}
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    Function GetOutstandingSurvey(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetOutstandingSurvey
+        Try
+            Return New Utestående With {.IsStartedFromElderix = isStartedFromElderix}
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

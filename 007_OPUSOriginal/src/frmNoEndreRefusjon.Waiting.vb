@@ -655,30 +655,6 @@ Partial Class frmNoEndreRefusjon
 
     End Function
 
-    Private Sub cmdFinnBehTid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFinnBehTid.Click
-        Try
-            GLBDate = Now
-            Dim frm As New frmJrBehTid()
-            frm.InsuranceSystem = InsuranceSystem
-            frm.GrpMain = GrpMain
-            frm.Dekningstype = Dekningstype
-            frm.ShowDialog()
-            ' A date above the OLE zero date counts as a chosen time.
-            If GLBDate > Date.FromOADate(0) Then
-                ' The "yyyy-mm-dd" format drops the time part. The time is passed separately to
-                ' the time list.
-                CType(dtpBehDato, System.Windows.Forms.DateTimePicker).Value = CDate(VB6.Format(GLBDate, "yyyy-mm-dd"))
-                Call FillcboTime(cboBehTime, 5, GLBDate)
-            End If
-            ' The shared date is reset so that a later reader does not take this dialog's result
-            ' as its own.
-            GLBDate = Date.FromOADate(0)
-        Catch ex As Exception
-            Call ErrMod.VisErr(Me, ex, "frmNoEndreRefusjon.cmdFinnBehTid_Click")
-
-        End Try
-    End Sub
-
 	''' <summary>
 	''' Recalculates the refund for the code in lblRefTakstVerdi. It does nothing during startup,
 	''' when the label is empty, or for an insurance system not listed below. The branches differ
@@ -821,29 +797,6 @@ Partial Class frmNoEndreRefusjon
                 End If
         End Select
 	End Sub
-
-    Private Sub cboNoTrygdetakst_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNoTrygdetakst.SelectedIndexChanged
-        Dim iListYear As Integer
-        Dim iListNo As Long
-        ' Events raised while the combo is being filled at startup are ignored, so the stored
-        ' insurance system is not overwritten.
-        If bStartup Then Exit Sub
-        iListNo = VB6.GetItemData(cboNoTrygdetakst, cboNoTrygdetakst.SelectedIndex)
-        VisRegBehTid()
-        iListYear = GetNOInsuranceListYear(VB6.GetItemData(cboNoTrygdetakst, cboNoTrygdetakst.SelectedIndex))
-        ' The selected item's data is the insurance system value itself; the list year is derived
-        ' from the same value.
-        InsuranceSystem = VB6.GetItemData(cboNoTrygdetakst, cboNoTrygdetakst.SelectedIndex)
-        ' Only systems from 200701 up reload the coverage list and show the notice. Lower values
-        ' keep the current coverage list and give no message.
-        If InsuranceSystem >= 200701 Then
-            FillcboNODekning(cboDekning, InsuranceSystem)
-            MsgBox("Du har nå valgt " & CStr(iListYear) & " Trygdetakster, og behandlingen må kobles manuelt mot takst og beh. tidspunkt.", MsgBoxStyle.Information)
-        End If
-        ' Runs again after InsuranceSystem and the coverage list have changed, so the treatment
-        ' time display matches the new selection.
-        VisRegBehTid()
-    End Sub
 
     ''' <summary>
     ''' A time category is priced by joining the base code and the item data of the selected time.

@@ -344,4 +344,22 @@ Partial Public Class frmOmsetn
 		End If
 		
 	End Function
+
+	Private Sub SettOvfFil()
+        Dim cfgAccLinkForm As frmCfgAccLink = New frmCfgAccLink
+
+		cfgAccLinkForm.ShowDialog()
+
+
+		' The settings dialog can change SieXML, so the transfer caption is refreshed afterwards.
+		If UpgradeSupport.IsEconomyTypePresident OrElse UpgradeSupport.ProgRegn11 OrElse UpgradeSupport.IsBellaren Then
+			Dim accounts As New clsAccounts
+			accounts.GetByAccountingID(pubCID)
+			If accounts.SieXML Then
+				OverførPB.Text = "Skicka till LANVIVIO"
+			Else
+				OverførPB.Text = UpgradeSupport.LoadResString(3371)
+			End If
+		End If
+	End Sub
 End Class

@@ -5243,24 +5243,6 @@ ErrHandler:
 			HandleError(ex)
 		End Try
 	End Sub
-    ' From frmOmsetn.9.vb: SettOvfFil waits: Type frmCfgAccLink is not defined.
-	Private Sub SettOvfFil()
-        Dim cfgAccLinkForm As frmCfgAccLink = New frmCfgAccLink
-
-		cfgAccLinkForm.ShowDialog()
-
-
-		' The settings dialog can change SieXML, so the transfer caption is refreshed afterwards.
-		If UpgradeSupport.IsEconomyTypePresident OrElse UpgradeSupport.ProgRegn11 OrElse UpgradeSupport.IsBellaren Then
-			Dim accounts As New clsAccounts
-			accounts.GetByAccountingID(pubCID)
-			If accounts.SieXML Then
-				OverførPB.Text = "Skicka till LANVIVIO"
-			Else
-				OverførPB.Text = UpgradeSupport.LoadResString(3371)
-			End If
-		End If
-	End Sub
     ' From frmOmsetn.9.vb: VelgPB_Click waits: HentData is not declared. It may be inaccessible due to its protection level.
     Private Sub VelgPB_Click(eventSender As Object, eventArgs As EventArgs) Handles VelgPB.Click
 
@@ -5587,13 +5569,6 @@ ErrorHandler:
     Private Sub Utskrift(ByRef bExportEvlevan As Boolean)
         ' Prints in landscape unless the caller uses the other overload.
         Utskrift(bExportEvlevan, True)
-    End Sub
-    ' From frmOmsetn.frm.vb: cmdSettings_Click waits: SettOvfFil is not declared. It may be inaccessible due to its protection level.
-    Private Sub cmdSettings_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSettings.Click
-        SettOvfFil()
-        ' The setting is read again after the settings file is edited, so changes take effect
-        ' without reopening the form.
-        GetKassadagbokSetting()
     End Sub
     ' From frmOmsetn.frm.vb: cmdPrint_Click waits: Utskrift is not declared. It may be inaccessible due to its protection level.
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click

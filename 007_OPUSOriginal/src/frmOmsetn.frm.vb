@@ -315,4 +315,11 @@ Partial Public Class frmOmsetn
         Me.Close()
     End Sub
 
+
+    Private Sub cmdSettings_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSettings.Click
+        SettOvfFil()
+        ' The setting is read again after the settings file is edited, so changes take effect
+        ' without reopening the form.
+        GetKassadagbokSetting()
+    End Sub
 End Class

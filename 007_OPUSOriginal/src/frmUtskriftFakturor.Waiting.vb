@@ -107,81 +107,6 @@ err_Renamed:
         MsgBox("frmUtskriftFakturor: cmdPrint_Click" & vbNewLine & Err.Number & " " & Err.Description, MsgBoxStyle.Exclamation)
 
     End Sub
-    Public Sub mnuChangeDueDate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuChangeDueDate.Click
-
-        On Error GoTo err_Renamed
-
-        If Me._rightClickedRow < 0 Then
-            Exit Sub
-        End If
-
-        ' The invoice ID comes from column 7, while the menu was gated on the patient ID in column
-        ' 14.
-        Dim bID As Integer = CInt(IkkeNullTall(Me.DV.Rows(Me._rightClickedRow).Cells(7).Value))
-
-
-        If bID <= 0 Then
-            Exit Sub
-        End If
-
-        dtmForFall = DV.Rows(Me._rightClickedRow).Cells(5).Value
-        ' Reset before the dialog so a True left from an earlier run cannot block this update.
-        bCancel = False
-
-        Dim op As Object = New ADODB.Recordset
-        ' Lock type 3 is optimistic, so the row can be edited and saved with Update below.
-        op.Open("SELECT PurreStatus, Forfall, NestePurring, RID FROM Betaling WHERE ID = " & bID, AdoCon, 3, 3)
-        If Not op.EOF Then
-            ' Reminder statuses 3 and 4 refuse the change with a warning. 4 is also the status the
-            ' hide-exported filter drops.
-            If op.Fields("PurreStatus").Value = 3 Then
-                UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus3"))
-            ElseIf op.Fields("PurreStatus").Value = 4 Then
-                UserMessage.ShowWarning(Me, LoadResString("FaktBet_ChangeDueDateStatus4"))
-            Else
-                Balanse.DefInstance.frmInngGiro2 = Me
-                Balanse.DefInstance.LoadType = 5
-                Balanse.DefInstance.dtmDate = dtmForFall
-                Balanse.DefInstance.ShowDialog()
-                If bCancel = False Then
-                    ' The old due date is taken before it is overwritten, for the journal text.
-                    Dim gDate As Date = op.Fields("Forfall").Value
-                    op.Fields("Forfall").Value = dtmForFall
-                    Dim dtmNP As Date
-                    ' The next reminder date is recomputed from the new due date according to the
-                    ' status. With DgForfallTilPurr1 = 14 and DgPurr1TilPurr2 = 10, status 0 gives
-                    ' due + 14 days and status 2 gives due + 14 + 10 + 28 = 52 days. Any other
-                    ' status keeps the old NestePurring.
-                    If IkkeNullTall(op.Fields("PurreStatus").Value) = 0 Then
-                        dtmNP = DateAdd(DateInterval.Day, objWkr.DgForfallTilPurr1, op.Fields("Forfall").Value)
-                        op.Fields("NestePurring").Value = dtmNP
-                    ElseIf op.Fields("PurreStatus").Value = 1 Then
-                        dtmNP = DateAdd(DateInterval.Day, objWkr.DgForfallTilPurr1 + objWkr.DgPurr1TilPurr2 + objWkr.DaysReminder, op.Fields("Forfall").Value)
-                        op.Fields("NestePurring").Value = dtmNP
-                    ElseIf op.Fields("PurreStatus").Value = 2 Then 'speciellt...
-                        dtmNP = DateAdd(DateInterval.Day, objWkr.DgForfallTilPurr1 + objWkr.DgPurr1TilPurr2 + 28, op.Fields("Forfall").Value)
-                        op.Fields("NestePurring").Value = dtmNP
-                    End If
-
-                    op.Update()
-                    Dim sString As String = LoadResString(4446) & " " & LoadResString(3651) & " " & gDate & " " & LoadResString(3652) & " " & dtmForFall & " , " & LoadResString(4423) & " " & Me.DV.Rows(_rightClickedRow).Cells(0).Value.ToString
-                    NewLineInJournal(bID, sString, CInt(IkkeNullTall(op.Fields("RID").Value)))
-
-                    ' Only the due date cell is refreshed; the row keeps its Gray choice.
-                    Me.DV.Rows(_rightClickedRow).Cells(5).Value = dtmForFall.ToShortDateString
-                End If
-            End If
-        End If
-        op.Close()
-        op = Nothing
-        Exit Sub
-
-err_Renamed:
-        ErrMod.VisErr("frmUtskriftFakturor, mEndreForfall_Click")
-        Err.Clear()
-
-
-    End Sub
     Private Sub ExportToSvea(ByVal invoices As List(Of Rome.Service.InvoiceExportItem))
 
         ' Fetched once and shared by every invoice in this run.
@@ -248,10 +173,6 @@ err_Renamed:
         Return validationMessage
 
     End Function
-    Public Sub mnuChangeDueDate_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuChangeDueDate.Popup
-        mnuChangeDueDate_Click(eventSender, eventArgs)
-
-    End Sub
     Private Sub cmdInvoiceExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdInvoiceExport.Click
 
         ' False after a monthly search, whose rows cannot be exported.

@@ -161,4 +161,68 @@ Partial Public Module modPrintOuts
 
   End Sub
 
+
+  Private Sub PrintTraumaSchemeCompleted()
+    Dim sSQL As String
+    Dim rs As ADODB.Recordset
+
+    sSQL = "SELECT RefTBID FROM Journal WHERE Kode IN (" & 24401 & ") AND PID = " & GLBPID
+    rs = New ADODB.Recordset
+    rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+    If rs.EOF = False Then
+      While rs.EOF = False
+
+        If (rs.Fields("RefTBID").Value <> 0) Then
+
+          Dim FrmTraumU As frm_TraumeU = frm_TraumeU.DefInstance
+
+          FrmTraumU.ID = rs.Fields("RefTBID").Value
+          FrmTraumU.cmdPrint.PerformClick()
+
+          frm_TraumeU.DefInstance = Nothing
+        End If
+
+        rs.MoveNext()
+      End While
+    End If
+
+    rs.Close()
+    rs = Nothing
+
+  End Sub
+
+  Private Sub PrintTraumaSchemeDiagnosis()
+    Dim sSQL As String
+    Dim rs As ADODB.Recordset
+
+    sSQL = "SELECT RefTBID FROM Journal WHERE Kode IN (" & 12101 & ") AND PID = " & GLBPID
+    rs = New ADODB.Recordset
+    rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+    If rs.EOF = False Then
+      While rs.EOF = False
+
+        If (rs.Fields("RefTBID").Value <> 0) Then
+
+          Dim FrmTraumD As frm_TraumeD = frm_TraumeD.DefInstance
+
+          FrmTraumD.ID = rs.Fields("RefTBID").Value
+          FrmTraumD.cmdPrint.PerformClick()
+
+          frm_TraumeD.DefInstance = Nothing
+        End If
+
+        rs.MoveNext()
+      End While
+    End If
+
+    rs.Close()
+    rs = Nothing
+
+  End Sub
+
+  Public Sub PrintTraumaScheme()
+    PrintTraumaSchemeDiagnosis()
+    PrintTraumaSchemeCompleted()
+
+  End Sub
 End Module

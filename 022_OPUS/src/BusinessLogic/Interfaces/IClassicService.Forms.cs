@@ -9,8 +9,6 @@ namespace OPUS.BusinessLogic.Interfaces
     {
         void DoDividePayment(long recordID, double amount, long code, long triggerRecordID, long invoiceID);
         System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
-        System.Windows.Forms.Form GetOutstandingSurvey(bool isStartedFromElderix);
-        System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
@@ -28,6 +26,5 @@ namespace OPUS.BusinessLogic.Interfaces
         void ExportDG();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
         System.Windows.Forms.Form GetGalbemexLinkAppRec();
-        System.Windows.Forms.Form GetHELFOLinkSettings();
     }
 }
