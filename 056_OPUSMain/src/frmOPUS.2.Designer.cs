@@ -719,6 +719,7 @@ namespace OPUS.Main
             this.mnuClaimFK_FK65Plus_Patient.Size = new System.Drawing.Size(248, 22);
             this.mnuClaimFK_FK65Plus_Patient.Text = "ClaimFK_FK65Plus_Patient";
             this.mnuClaimFK_FK65Plus_Patient.Visible = false;
+            this.mnuClaimFK_FK65Plus_Patient.Click += new System.EventHandler(this.mnuClaimFK_FK65Plus_Patient_Click);
             // mnuReconciliation
             this.mnuReconciliation.Name = "mnuReconciliation";
             this.mnuReconciliation.Size = new System.Drawing.Size(248, 22);

@@ -1130,6 +1130,7 @@ namespace OPUS.Main
             this.galbemexSamhandlingLinkToolStripMenuItem.Size = new Size(239, 22);
             this.galbemexSamhandlingLinkToolStripMenuItem.Text = "HELFO Edi innstillinger";
             this.galbemexSamhandlingLinkToolStripMenuItem.Visible = false;
+            this.galbemexSamhandlingLinkToolStripMenuItem.Click += new System.EventHandler(this.galbemexSamhandlingLinkToolStripMenuItem_Click);
             //
             // mnuSchools
             //

@@ -34,12 +34,6 @@ namespace OPUS.Main
             OpenInitialBalance(BalanceLoadType.TVR2008);
         }
 
-        // waits for: The name 'OpenClaimFK_FK65Plus_Patient' does not exist in the current context
-        private void mnuClaimFK_FK65Plus_Patient_Click(object sender, EventArgs e)
-        {
-            OpenClaimFK_FK65Plus_Patient();
-        }
-
         // waits for: 'eSchedulerView' does not contain a definition for 'NBStatus'
         /// <summary>
         /// Open Scheduler with view by NBStatus
@@ -411,27 +405,6 @@ namespace OPUS.Main
                 return new Guid(sesionGuidString);
             else
                 return Guid.Empty;
-        }
-
-        // waits for: 'Service' does not contain a definition for 'GetHELFOLinkSettings' and no accessible extension method 'GetHELFOLinkSettings' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Link settings form
-        /// </summary>
-        private void galbemexSamhandlingLinkToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                this.Refresh();
-                Form f = ClassicServiceObject.GetHELFOLinkSettings();
-
-                if (f != null)
-                    OpenForm(f, true, false, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-
         }
 
         // waits for: 'Service' does not contain a definition for 'GetGalbemexLinkAppRec' and no accessible extension method 'GetGalbemexLinkAppRec' accepting a first argument of type 'Service' could be found

@@ -372,5 +372,30 @@ namespace OPUS.Main
             Original.frm_StatusSok frm = new Original.frm_StatusSok();
             frm.Show(this);
         }
+
+        /// <summary>
+        /// Link settings form
+        /// </summary>
+        private void galbemexSamhandlingLinkToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                Form f = ClassicServiceObject.GetHELFOLinkSettings();
+
+                if (f != null)
+                    OpenForm(f, true, false, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+
+        }
+
+        private void mnuClaimFK_FK65Plus_Patient_Click(object sender, EventArgs e)
+        {
+            OpenClaimFK_FK65Plus_Patient();
+        }
     }
 }

@@ -47,8 +47,6 @@ namespace OPUS.Main
             this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // line 728
             this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
-            // line 740
-            this.mnuClaimFK_FK65Plus_Patient.Click += new System.EventHandler(this.mnuClaimFK_FK65Plus_Patient_Click);
             // line 746
             this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
             // line 752
@@ -278,8 +276,6 @@ namespace OPUS.Main
             this.mnuReportTexts.Click += new System.EventHandler(mnuReportTexts_Click);
             // line 1213
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
-            // line 1221
-            this.galbemexSamhandlingLinkToolStripMenuItem.Click += new System.EventHandler(this.galbemexSamhandlingLinkToolStripMenuItem_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
             // line 1282

@@ -2,7 +2,8 @@
 // calls with false and the Elderix functions of the other versions' timers (frmOPUS.9.cs, frmOPUSMain.Waiting.cs) with
 // true, and OpenTurnoverSurvey2, which mnuTurnoverSurvey2_Click (frmOPUS.6.2.cs; the designer wires it to Turnover
 // Survey 2, mnuPaymentSurvey2) calls: they open 007's payment surveys through Service.GetPaymentSurveyForm (frmPaymentView)
-// and GetTurnOverSurveyForm2 (frmOmsetn2), as OpenPatientStatistics opens its survey (frmOPUS.ClassicScreens.cs).
+// and GetTurnOverSurveyForm2 (frmOmsetn2), as OpenPatientStatistics opens its survey (frmOPUS.ClassicScreens.cs). s7-T: OpenClaimFK_FK65Plus_Patient,
+// which mnuClaimFK_FK65Plus_Patient_Click (frmOPUS.6.2.cs) calls, opens Service.GetClaimFK_FK65Plus_Patient (Utestående) the same way.
 using System;
 using System.Windows.Forms;
 
@@ -33,6 +34,23 @@ namespace OPUS.Main
             {
                 this.Refresh();
                 Form newForm = ClassicServiceObject.GetTurnOverSurveyForm2();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenClaimFK_FK65Plus_Patient()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetClaimFK_FK65Plus_Patient();
                 if (newForm != null)
                 {
                     this.OpenForm(newForm, false, false, true);
