@@ -132,20 +132,6 @@ ErrorHandler:
     ' s7-c: GetPaymentSurveyForm and GetTurnOverSurveyForm2 stand in Service.Screens.vb again (frmPaymentView and frmOmsetn2 build).
     ' s7-c: frmOmsetn and Utestående build now, but not their constructors (frmOmsetn.Waiting.vb: Entity.BILLING, Permission.SEARCH_MASTER_LICENSE, SettingType.SYSTEM and its SetPermissions' rights stand nowhere; Utest_ende.Waiting.vb: SetPermissions' Entity.Order, Permission.ItemApprove/ItemApprove_Link), and frmOmsetn's data load HentData stands nowhere: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient wait for those.
 
-    ''' <summary>
-    ''' The Elderix flag is set in the initializer, before the caller shows the form, so it is already
-    ''' in place when the form loads.
-    ''' </summary>
-    Public Function GetTurnOverSurveyForm(ByVal isStartedFromElderix As Boolean) As Form _
-        Implements BusinessLogic.Interfaces.IClassicService.GetTurnOverSurveyForm
-        Try
-            Return New frmOmsetn With {.IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
 
 
 

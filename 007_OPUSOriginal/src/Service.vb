@@ -921,4 +921,18 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+
+    ''' <summary>
+    ''' The Elderix flag is set in the initializer, before the caller shows the form, so it is already
+    ''' in place when the form loads.
+    ''' </summary>
+    Public Function GetTurnOverSurveyForm(ByVal isStartedFromElderix As Boolean) As Form _
+        Implements BusinessLogic.Interfaces.IClassicService.GetTurnOverSurveyForm
+        Try
+            Return New frmOmsetn With {.IsStartedFromElderix = isStartedFromElderix}
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

@@ -8,7 +8,6 @@ namespace OPUS.BusinessLogic.Interfaces
     public partial interface IClassicService
     {
         void DoDividePayment(long recordID, double amount, long code, long triggerRecordID, long invoiceID);
-        System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);

@@ -72,9 +72,10 @@ namespace OPUS.BusinessLogic.Interfaces
         void OpenPeriodontal(bool deleted);
         // s7-k: the FK pre-assessment (frmSERequest)
         void OpenSERequest(System.Windows.Forms.Form frmParent, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool dontShowSave, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(0)] ref int lngRequestID, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] ref string strJournalID);
-        // s7-T: 007's surveys of outstanding invoices / FK 65+ claims (Utestående) and the HELFO link settings build now.
+        // s7-T: 007's turnover survey (frmOmsetn), the surveys of outstanding invoices / FK 65+ claims (Utestående) and the HELFO link settings build now.
         System.Windows.Forms.Form GetOutstandingSurvey(bool isStartedFromElderix);
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         System.Windows.Forms.Form GetHELFOLinkSettings();
+        System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
     }
 }
