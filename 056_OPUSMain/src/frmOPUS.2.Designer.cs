@@ -688,6 +688,7 @@ namespace OPUS.Main
             this.mnuTurnoverSurvey.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.O | System.Windows.Forms.Keys.Control)));
             this.mnuTurnoverSurvey.Size = new System.Drawing.Size(248, 22);
             this.mnuTurnoverSurvey.Text = "Turnover Survey";
+            this.mnuTurnoverSurvey.Click += new System.EventHandler(this.mnuTurnoverSurvay_Click);
             // mnuPaymentSurvey
             this.mnuPaymentSurvey.Name = "mnuPaymentSurvey";
             this.mnuPaymentSurvey.Size = new System.Drawing.Size(248, 22);

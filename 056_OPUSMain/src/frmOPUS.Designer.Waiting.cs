@@ -41,8 +41,6 @@ namespace OPUS.Main
             this.mnuPayEx.Click += new System.EventHandler(this.mnuPayEx_Click);
             // line 697
             this.mnuRivr.Click += new System.EventHandler(this.mnuRivr_Click);
-            // line 706
-            this.mnuTurnoverSurvey.Click += new System.EventHandler(this.mnuTurnoverSurvay_Click);
             // line 723
             this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // line 728

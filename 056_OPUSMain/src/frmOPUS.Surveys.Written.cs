@@ -3,7 +3,9 @@
 // true, and OpenTurnoverSurvey2, which mnuTurnoverSurvey2_Click (frmOPUS.6.2.cs; the designer wires it to Turnover
 // Survey 2, mnuPaymentSurvey2) calls: they open 007's payment surveys through Service.GetPaymentSurveyForm (frmPaymentView)
 // and GetTurnOverSurveyForm2 (frmOmsetn2), as OpenPatientStatistics opens its survey (frmOPUS.ClassicScreens.cs). s7-T: OpenClaimFK_FK65Plus_Patient,
-// which mnuClaimFK_FK65Plus_Patient_Click (frmOPUS.6.2.cs) calls, opens Service.GetClaimFK_FK65Plus_Patient (Utestående) the same way.
+// which mnuClaimFK_FK65Plus_Patient_Click (frmOPUS.6.2.cs) calls, opens Service.GetClaimFK_FK65Plus_Patient (Utestående) the same way. So do OpenTurnoverSurvey
+// (Service.GetTurnOverSurveyForm, frmOmsetn), called by the Elderix timers with true, and mnuTurnoverSurvay_Click, the name the designer
+// wires Turnover Survey (mnuTurnoverSurvey) to, which calls it with false as mnuPaymentSurvey_Click calls OpenPaymentSurvey.
 using System;
 using System.Windows.Forms;
 
@@ -51,6 +53,28 @@ namespace OPUS.Main
             {
                 this.Refresh();
                 Form newForm = ClassicServiceObject.GetClaimFK_FK65Plus_Patient();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuTurnoverSurvay_Click(object sender, EventArgs e)
+        {
+            OpenTurnoverSurvey(false);
+        }
+
+        private void OpenTurnoverSurvey(bool isStartedFromElderix)
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetTurnOverSurveyForm(isStartedFromElderix);
                 if (newForm != null)
                 {
                     this.OpenForm(newForm, false, false, true);
