@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of BAutoReadHeaders.vb; they wait for the forms/reports frmAutoRead (issues 14, 15); members of left-out code AddNewFile, AddNewHeader, AddNewRecord, BAutoReadHeaders, BeginTransaction, CommitTransaction, DBAutoRead, DisplayErrorMessage, FileCreatedDate, FileNo, FileReadDate, GetEnumerator, RegisterPayments, RollBackTransaction, System_Renamed; what stands nowhere: IUnknown.
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: SaveData: BC30002 Type 'frmAutoRead' is not defined; NewEnumPaymentsToFile: BC30002 Type 'stdole.IUnknown' is not defined.
 
 Partial Class BAutoReadHeaders
 	''' <summary>

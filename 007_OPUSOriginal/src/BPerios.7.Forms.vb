@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of BPerios.7.vb; they wait for members of left-out code BPerios, UserID; what stands nowhere: SnomedCTStat.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SaveData2: BC30002 Type 'SnomedCTStat' is not defined.
 
 Partial Class BPerios
     ''' <summary>

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of BetAvt.vb; OKPB_Click waits for the invoice prints of left-out module code (PrintSDelfaktura, PrintDFaktura, PrintInvoice, PrintFaktura ...), PrintType.opBetalingsplan and MinorApplicationType.OpusKrone, BetAvt_Load for OPUS.Defaults.TypeOfDefaults and c1TextBoxControllerInit (its load), which stand nowhere (s7-I: RefForm and AvbrytPB_Click, which waited only for frmFaktKont, stand in BetAvt.vb again).
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: OKPB_Click: BC30456 'opBetalingsplan' is not a member of 'PrintType'; BetAvt_Load: BC30456 'Defaults' is not a member of 'OPUS'.
 Imports OPUS.UI.General
 Imports OPUS.UI.General.ButtonItems
 Imports OPUS.Global

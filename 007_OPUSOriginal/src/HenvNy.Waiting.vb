@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of HenvNy.3.vb and HenvNy.4.vb; they wait for what stands nowhere: PrintHenvisning (the referral's print), 009 SearchType.DblClick/Navn and 022 ActorType.Lege/Klinisk_avdeling/Fagperson (the recipient searches).
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: pbTil_Click: BC30456 'DblClick' is not a member of 'SearchType'; _pbTil_3_Click: BC30456 'Fagperson' is not a member of 'ActorType'; cmdPrint_Click: BC30451 'PrintHenvisning' is not declared.
 Partial Friend Class HenvNy
 
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click

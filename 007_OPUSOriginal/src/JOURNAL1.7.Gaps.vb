@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of JOURNAL1.7.vb; they wait for members of left-out code GetToothName, HentSisteOvfID; what stands nowhere: Lang, RecordIsExportedToKasseDagbok.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: CheckDeleteEconomicSoftware: BC30451 'RecordIsExportedToKasseDagbok' is not declared.
 Imports System.Collections.Generic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General

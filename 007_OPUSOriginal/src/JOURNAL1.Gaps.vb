@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of JOURNAL1.vb; they wait for members of left-out code EnumStatusType, SetStatusPerio, TypeOfCoin, UserID, clsPerio, modPerio; what stands nowhere: Day, StudentEmployee.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: pAterforJournal: BC30456 'StudentEmployee' is not a member of 'EmployeeType'.
 Imports System.Math
 Imports ADODB
 Imports OPUS.Original.MainOpus

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of MainOpus.4.vb; they wait for the forms/reports InngGiro2, Notatblokk, Reseptutskrift, SetExaminationInterval, Utestående (issues 14, 15); members of left-out code ExaminationReimbursementIsValid, PasVelg; what stands nowhere: DoRefreshDentalForms, Kassa.
+' Re-checked s7-T: StartUtestående and StartNotatblokk (MainOpus.4.vb) came back. 1 wait; first errors: CheckExaminationInterval: BC30002 Type 'SetExaminationInterval' is not defined.
 Imports ADODB
 Imports OPUS.UI
 Imports OPUS.UI.General

@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.14.vb; they wait for members of left-out code SkrivNoTrygdRegnAnnen, SkrivNoTrygdRegnOrto, SkrivNoTrygdSkjema, SkrivNoTrygdSkjema08, SkrivNoTrygdSkjema09, SkrivNoTrygdSkjema11, SkrivNoTrygdSkjema12.
 ' Re-checked s6-e4 (SkrivNoTrygdSkjema09/11 build now, and with them SkrivNoTrygdRegning09/11): the others wait for SkrivNoTrygdSkjema, SkrivNoTrygdSkjema08 and SkrivNoTrygdSkjema12.
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: SkrivNoTrygdRegning: BC30451 'SkrivNoTrygdSkjema' is not declared; SkrivNoTrygdRegning12: BC30451 'SkrivNoTrygdSkjema12' is not declared; SkrivNoTrygdRegning08: BC30451 'SkrivNoTrygdSkjema08' is not declared.
 Imports ADODB
 Imports OPUS.Original.DataKonv
 Imports OPUS.UI.General

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.15.vb; they wait for the forms/reports rptNoTRefusjon07 (issues 14, 15); members of left-out code KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema: BC30456 'SELECTED_PAGE' is not a member of 'PrintType'.
 Imports ADODB
 Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

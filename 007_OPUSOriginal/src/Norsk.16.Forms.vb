@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.16.vb; they wait for the forms/reports rptNoTRefusjon08 (issues 14, 15); members of left-out code Flater, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema08: BC30456 'LabelPrint' is not a member of 'PrintType'.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.Original.mod_Tekniker
 Imports OPUS.Original.DataKonv

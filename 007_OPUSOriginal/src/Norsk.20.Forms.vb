@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.20.vb; they wait for the forms/reports rptNoTRegning07 (issues 14, 15); members of left-out code KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdRegnAnnen: BC30456 'Original' is not a member of 'PrintType'.
 Imports Opus.Common
 Imports OPUS.UI.General
 Imports Opus.Altinn

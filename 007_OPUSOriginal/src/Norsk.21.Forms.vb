@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.21.vb; they wait for the forms/reports rptNoTSamleregning07 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning: BC30456 'SamleregningAuto' is not a member of 'PrintType'.
 Imports Microsoft.VisualBasic.Compatibility
 Imports ADODB
 Imports DataDynamics.ActiveReports

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.22.vb; they wait for the forms/reports rptNoTSamleregning08 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning08: BC30456 'ptPDFexport' is not a member of 'PrintType'.
 Imports ADODB
 Imports System.Windows.Forms
 Imports DataDynamics.ActiveReports

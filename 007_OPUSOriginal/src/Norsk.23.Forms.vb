@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.23.vb; they wait for the forms/reports rptNoTSamleregning09 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning09: BC30456 'WHTextFile' is not a member of 'PrintType'.
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 Imports System.Web

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.24.vb; they wait for the forms/reports rptNoTSamleregning09 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning11: BC30456 'pyDirectly' is not a member of 'PrintType'.
 Imports ADODB
 Imports OPUS.UI.General
 Imports DataDynamics.ActiveReports.Document

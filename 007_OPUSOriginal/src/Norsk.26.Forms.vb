@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.26.vb; they wait for members of left-out code PrintFaktura, pAterforJournal.
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: TilbakeforNoTSLinjer, TilbakeforNoTRLinjer: BC30451 'pAterforJournal' is not declared; NoPrintAll: BC30451 'PrintFaktura' is not declared.
 Imports OPUS.UI.General.MessageBoxModule
 Imports ADODB.SchemaTypeEnum
 Imports ADODB.ConnectionModeEnum

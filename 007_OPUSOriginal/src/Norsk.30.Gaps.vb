@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.30.vb; they wait for what stands nowhere: OpuslangTyper, aBitt.
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: IsFrikortRef24, IsFrikortRef15: BC30456 'aBitt' is not a member of 'Norsk.OpusNRefType15'; ThGruppe: BC30451 'OpuslangTyper' is not declared.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module Norsk

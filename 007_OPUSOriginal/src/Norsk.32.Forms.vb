@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.32.vb; they wait for the forms/reports rptNoTRefusjon13 (issues 14, 15); members of left-out code Flater, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema13: BC30456 'PRINTER_AUTO_END_DOCKED' is not a member of 'PrintType'.
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports System.Drawing.Printing

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.34.vb; they wait for the forms/reports rptNoTRefusjon151, rptNoTRefusjon152 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema15: BC30389 'OPUS.Original.rptNoTRefusjon151.Detail' is not accessible in this context because it is 'Private'.
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports OPUS.UI.General.PrintUI

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.35.vb; they wait for the forms/reports rptNoTRefusjon161, rptNoTRefusjon162 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema16: BC30311 Value of type 'rptNoTRefusjon161' cannot be converted to 'Integer'.
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 Imports DataDynamics.ActiveReports

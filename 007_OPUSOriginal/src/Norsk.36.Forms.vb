@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.36.vb; they wait for the forms/reports Journal, rptNoTRefusjon171, rptNoTRefusjon172 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema17: BC30456 'BittFSenior' is not a member of 'Norsk.OpusNRefType15'.
 Imports OPUS.UI.General.PrintUI
 Imports OPUS.UI.General.BoldUI
 Imports Opus.Common

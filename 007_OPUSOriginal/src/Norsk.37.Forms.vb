@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.37.vb; they wait for the forms/reports rptNoTRefusjon181, rptNoTRefusjon182 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema18: BC30456 'VoksneTK80' is not a member of 'Norsk.OpusNRefusion'.
 Imports Opus.DataAccess
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Export.Pdf

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.38.vb; they wait for the forms/reports rptNoTRefusjon191, rptNoTRefusjon192 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema19: BC30311 Value of type 'rptNoTRefusjon191' cannot be converted to 'Integer'.
 Imports Microsoft.VisualBasic.Compatibility
 Imports ADODB
 Imports OPUS.UI.General.PrintUI

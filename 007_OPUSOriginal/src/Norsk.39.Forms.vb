@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.39.vb; they wait for the forms/reports rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema20: BC30451 'IsFrikortRef15' is not declared.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports DataDynamics.ActiveReports
 Imports OPUS.UI.General

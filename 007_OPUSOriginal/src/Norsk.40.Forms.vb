@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.40.vb; they wait for the forms/reports rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport; what stands nowhere: Kassa.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema21: BC30456 'Readmition' is not a member of 'Norsk.OpusNRefType15'.
 Imports OPUS.Rome
 Imports OPUS.Rome.Service
 Imports OPUS.UI.General

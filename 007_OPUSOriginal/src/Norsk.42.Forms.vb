@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.42.vb; they wait for the forms/reports Teeth, rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef15, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema23: BC30456 'CustomerPrint' is not a member of 'PrintType'.
 Imports System.Data.SqlClient
 Imports OPUS.UI.General
 Imports OPUS.BusinessLogic

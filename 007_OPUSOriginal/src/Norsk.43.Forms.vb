@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.43.vb; they wait for the forms/reports rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef24, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema24: BC30451 'IsFrikortRef24' is not declared.
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General
 Imports DataDynamics.ActiveReports

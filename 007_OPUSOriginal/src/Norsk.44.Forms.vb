@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.44.vb; they wait for the forms/reports rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef24, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport; what stands nowhere: FirstName.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema26: BC30456 'Copy' is not a member of 'PrintType'.
 Imports System.Math
 Imports System.Drawing
 Imports System.Windows.Forms

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.47.vb; they wait for the forms/reports rptNoTSamleregning16 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning16: BC30456 'Main' is not a member of 'PrintType'.
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports System.Drawing.Printing

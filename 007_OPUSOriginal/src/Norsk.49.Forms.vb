@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.49.vb; they wait for the forms/reports rptNoTSamleregning18 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning18: BC30456 'Samleregning' is not a member of 'PrintType'.
 Imports OPUS.Original.mod_Tekniker
 Imports System.Data.SqlClient
 Imports OPUS.Base

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.54.vb; they wait for the forms/reports rptNoTSamleregning20 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning23: BC30456 'eRepGeneral_Side_start' is not a member of 'PrintType'.
 Imports System.Globalization.CultureInfo
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.55.vb; they wait for the forms/reports rptNoTSamleregning20 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord; what stands nowhere: Pasient.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning25: BC30451 'RefOrtoType' is not declared.
 Imports Microsoft.VisualBasic.Compatibility
 Imports Rallavik.BusinessLogic
 Imports OPUS.UI.General

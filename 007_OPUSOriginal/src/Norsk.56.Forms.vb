@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.56.vb; they wait for the forms/reports frmNOTrygdRegning (issues 14, 15).
+' Re-checked s7-T: Check_GyldigKombinasjon and Check_GyldigOppgjør (Norsk.56.vb) came back. 1 wait; first errors: HelfoStartOppgjorRegning: BC30389 'OPUS.Original.frmNOTrygdRegning.TaMedLinjer' is not accessible in this context because it is 'Private'.
 Imports OPUS.Helfo
 Imports System.Linq
 

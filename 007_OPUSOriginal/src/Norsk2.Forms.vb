@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk2.vb; they wait for the forms/reports rptNoTSamleregning20 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning24: BC30456 'Download' is not a member of 'PrintType'.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module Norsk

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of NorskTrygd.vb; they wait for the forms/reports rptNoTRefusjon201, rptNoTRefusjon202 (issues 14, 15); members of left-out code Flater, IsFrikortRef24, KommNavnAvKommnr, KommNavnAvPostnr, PrintReport, Refund.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdSkjema25: BC30456 'Tillegg_G' is not a member of 'Norsk.OpusNRefType15'.
 Imports System.Data.SqlClient
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General

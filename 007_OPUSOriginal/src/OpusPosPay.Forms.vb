@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of OpusPosPay.vb; they wait for members of left-out code SetPosRef, pppSendRequest.
+' Re-checked s7-T (with today's forms in): 6 wait, none compiles yet; first errors: PurchaseManual, Purchase ...: BC30451 'SetPosRef' is not declared; cmdSend_Click, cmdCancel_Click: BC30451 'pppSendRequest' is not declared; StartPosPayTransaction: BC30451 'cmdSend_Click' is not declared.
 Imports PPPCOMSERVERLib
 Imports System.Data.SqlClient
 Imports System.Timers

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of OpusPosPay.vb; they wait for members of left-out code PurchaseManual; what stands nowhere: ConfigConstants, Day.
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: pppSendRequest, GetNextSequenceNumber: BC30451 'ConfigConstants' is not declared; SetPosRef: BC30107 'Day' is an Enum type and cannot be used as an expression.
 Imports PPPCOMSERVERLib
 Imports System.Data.SqlClient
 Imports System.Timers

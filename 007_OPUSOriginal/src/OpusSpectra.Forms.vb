@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of OpusSpectra.vb; they wait for the forms/reports frmSpectra (issues 14, 15).
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: Purchase: BC30002 Type 'frmSpectra' is not defined.
 Imports System.Runtime.InteropServices
 Imports OPUS.UI.General
 Imports VB = Microsoft.VisualBasic

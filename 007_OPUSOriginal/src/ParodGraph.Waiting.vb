@@ -1,4 +1,5 @@
 ' Left out: members of ParodGraph moved unchanged out of its pieces (the file each names); each waits for the first error named above it.
+' Re-checked s7-T: DrawToothUpperGraph, DrawToothLowerGraph, DrawToothGraphs (ParodGraph.9.vb), PaintPile2 and PaintAllDeeps2 (ParodGraph.12.vb) came back. 9 wait; first errors: PrintAllExamines2: BC30451 'eStatus' is not declared; LocateTooth: BC30456 'opExGM' is not a member of 'ParodGraph.EnumExamine'; MovePosition: BC30451 'MoveFurcMobPocketToothByTooth' is not declared; PaintToothNumber: BC30456 'old' is not a member of 'ParodGraph.EnumTypeOfBarChartDesgin'; PrintToothText: BC30456 'opPresentAndOk' is not a member of 'ParodGraph.ToothStatus'; PrintToothNumber: BC30451 'PaintToothNumber' is not declared; 3 more with other first errors.
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic

@@ -1,5 +1,5 @@
 Option Explicit On
-' Left out: members moved unchanged out of Service.3.vb; they wait for members of left-out code (PrintPatientInfo); GetTannlegeVaktenForm (frmTannlegevakt builds) stands in Service.Screens.vb again.
+' Left out: members moved unchanged out of Service.3.vb; they wait for members of left-out code (PrintPatientInfo); GetTannlegeVaktenForm (frmTannlegevakt builds) stands in Service.Screens.vb again. Re-checked s7-T: GetHELFOLinkSettings builds (OPUS.Helfo.frm_Settings, 062) and stands in Service.3.vb; GetGalbemexLinkAppRec/GetGalbemexLinkSettings wait for OPUS.GalbemexLink.frm_ApplikasjonsLogg/frm_LinkSettings (stand nowhere), OpusGlobal_PrintPatientInfo for PrintPatientInfo, OpusGlobal_PrintExternalMessage for ExternalMessageTypesEnum.Consultation, New for OpusGlobal_PrintExternalMessage.
 Imports OPUS.UI.General.PrintUI
 
 Partial Class Service

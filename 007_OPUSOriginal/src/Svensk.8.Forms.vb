@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Svensk.8.vb; they wait for members of left-out code SetMakulerat.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: DeleteReversedATB32005: BC30451 'SetMakulerat' is not declared.
 Imports ADODB
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Utestående's pieces; each waits for what the note above it names (its first error).
+' Re-checked s7-T (with today's forms in): 11 wait, none compiles yet; first errors: PrintReport, reportClaimFKPrint: BC30456 'Printout' is not a member of 'PrintType'; ActiveEmployeeChanged, New: BC30451 'SetPermissions' is not declared; SetPermissions: BC30456 'Order' is not a member of 'Entity'; Vis: BC30451 'BelopTOppgjor' is not declared; 5 more with other first errors.
 Option Strict Off
 Option Explicit On
 

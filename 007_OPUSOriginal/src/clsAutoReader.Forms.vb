@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of clsAutoReader.vb; they wait for members of left-out code CreateInterestInvoice.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: AutoReader_CreateInterestInvoice2: BC30332 Value of type 'clsUOAutoReader.InterestInvoice2()' cannot be converted to 'clsUOAutoReader.InterestInvoice2()' because 'clsUOAutoRea.
 Imports OPUS.UI.General
 Imports OPUS.Global
 Imports OPUS.UXL

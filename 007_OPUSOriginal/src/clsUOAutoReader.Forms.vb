@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of clsUOAutoReader.vb; they wait for the forms/reports frmAutoRead, frmAutoReadReports (issues 14, 15); members of left-out code CreateInterestInvoice.
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: AutoRead2: BC30002 Type 'frmAutoRead' is not defined; OpenReports2: BC30002 Type 'frmAutoReadReports' is not defined; RaiseEventCreateInvoice2: BC30456 'CreateInterestInvoice' is not a member of 'modFaktura'.
 Imports OPUS.UI.General
 Imports OPUS.UI.Main
 

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of clsUOPeriodontal.vb; they print through frmPeriodontal.PrintParod, which waits in frmPeriodontal.Waiting.vb (s7-k: Display and DisplayDeleted build again in clsUOPeriodontal.vb).
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: PrintParod, PrintEpikrise ...: BC30456 'PrintParod' is not a member of 'frmPeriodontal'.
 
 Partial Class clsUOPeriodontal
 

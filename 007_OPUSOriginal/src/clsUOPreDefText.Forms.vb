@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of clsUOPreDefText.vb; they wait for the forms/reports frmPreDefText (issues 14, 15).
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: Display2, Display ...: BC30002 Type 'frmPreDefText' is not defined.
 Imports ADODB
 Imports OPUS.UI.General
 

@@ -2,6 +2,7 @@
 ' GetAccount, SetAccountsForBellaren, AddValuesToDgv, AddValuesToDgvBrilato, SetNorwegianStandardIhht, SetAccountsForICount: about 100 EconomiAccountInternNo accounts of another version (UtestaendeKunder, Rorelsekostnad, OPUS_PatientsBetvedertagen*, DFacc_* ...), with no code in the first commit;
 ' frmCfgAccLink_Load: OpusSetting.GetSetting(9000, 14, computer, 21) fits none of 009's overloads without narrowing, MinorApplicationType.Karius/Kariusnord, Permission.HasAccess(27, 32) (no overload takes two numbers);
 ' PrepareGUIForDimensions: DimensionConnectionType.Account; OKToSave and Translate: Språk; pbFinnAccOvfFil_Click: EconomyType.UKVP/Ekspederingsapoteket, Entity.CompanyECO, Permission.ExportOutsize; SaveAccount: Permission.WriteAccess; OKPB_Click calls OkToSave and SaveAccount, CreateAccountsAccordingToStandard GetAccount.
+' Re-checked s7-T (with today's forms in): 14 wait, none compiles yet; first errors: AddValuesToDgv, SetAccountsForICount ...: BC30456 'AvdStandardUnits' is not a member of 'EconomiAccountInternNo'; pbFinnAccOvfFil_Click, Translate: BC30456 'UKVP' is not a member of 'EconomyType'; GetAccount: BC30456 'OPUS_PatientsResultateneAnnuleringer' is not a member of 'EconomiAccountInternNo'; SetAccountsForBellaren: BC30456 'DFacc_Fee' is not a member of 'EconomiAccountInternNo'; 7 more with other first errors.
 Option Strict Off
 Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility.VB6

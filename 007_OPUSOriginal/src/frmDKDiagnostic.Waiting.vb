@@ -1,5 +1,6 @@
 ' Left out: members moved unchanged out of frmDKDiagnostic.*.vb; each waits for what its note names (the print: rptDKDiagnostic's
 ' tooth fields are Labels in its first-commit declarations, which have no Image; PrintType.Diagnostic stands nowhere).
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: PrintDiagnostic: BC30456 'Image' is not a member of 'Label'; cmdSave_Click: BC30451 'PrintDiagnostic' is not declared.
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic

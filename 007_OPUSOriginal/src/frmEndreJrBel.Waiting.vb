@@ -2,6 +2,7 @@
 ' PrepareForPermissions), Rallavik.BusinessLogic.Helpers.SioValidatorHelper (the load), SeDentalCareContract(Diagnosis),
 ' DentalWebService.GetSeFKPatientByActorID and PatientHandler.FkPatientData (cboDiagnose's handler). The reference-price members
 ' they call are this form's own now (frmEndreJrBel.Written.vb).
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: PrepareForPermissions: BC30456 'SeTVR2008Settings' is not a member of 'Entity'; frmEndreJrBel_Load: BC30456 'SioValidatorHelper' is not a member of 'Rallavik.BusinessLogic.Helpers'; cboDiagnose_SelectedValueChanged: BC30002 Type 'SeDentalCareContract' is not defined.
 Imports System.Text
 Imports OPUS.Data
 Imports OPUS.Data.Dental

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frmEpicrisis.vb; they wait for what stands nowhere: the setting enums OpusViewID/OpusSettingID (the print-patient-name setting), PerioType (Epikrise, the Perio row's type), the text chooser frmEpicrisisChooseText.
+' Re-checked s7-T (with today's forms in): 4 wait, none compiles yet; first errors: chkPatientName_CheckedChanged, frmEpikrise_Load: BC30451 'OpusViewID' is not declared; pbOK_Click: BC30451 'PerioType' is not declared; cmdChooseText_Click: BC30002 Type 'frmEpicrisisChooseText' is not defined.
 Partial Friend Class frmEpicrisis
 
     Private Sub frmEpikrise_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frmExaminationRptFiSv3.vb; they wait: 'Patient' here is 007's own Patient class (OPUS.Original.Patient, the sex values Onyx reads), which shadows 022's OPUS.Data.Main.Patient the form means ('Value of type Customer cannot be converted to Patient').
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: PatientIsRegisteredAsVeteran: BC30311 Value of type 'Customer' cannot be converted to 'Patient'; btnVeteran_CheckedChanged: BC30451 'PatientIsRegisteredAsVeteran' is not declared.
 Partial Public Class frmExaminationRptFiSv3
 
     Private Function PatientIsRegisteredAsVeteran() As Boolean

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frmHenvList.vb; each waits for what its note names.
+' Re-checked s7-T: TDBGrid_DoubleClick, mListRemissGetFHP_Click and mListRemissReprint_Click (frmHenvList.vb) came back. 1 wait; first errors: TDBGrid_HeadClick: BC30456 'AT_XDATE_CURRENT_CULTURE' is not a member of 'OPUSXarrayDB.XTYPE'.
 Partial Friend Class frmHenvList
     ' From frmHenvList.vb: BC30456 'AT_XDATE_CURRENT_CULTURE' is not a member of 'OPUSXarrayDB.XTYPE' (049; nor AT_XSTRING_CURRENT_CULTURE)
     ''' <summary>

@@ -30,6 +30,7 @@
 ' SettAvListe's Data.DataRow: in namespace OPUS.Original the containing namespace OPUS.Data is found before any import, so
 ' neither a file alias `Data = System.Data` (tried) nor a project one (same rule; it would reach every file) mends it: only
 ' the line itself naming System.Data.DataRow would.
+' Re-checked s7-T (with today's forms in): 42 wait, none compiles yet; first errors: optDKSS_CheckedChanged, pbVisForhåndslagring_Click ...: BC30451 'HentData' is not declared; CreateExtServicePatientFromCustomer, btnReportDeflection_Click: BC30002 Type 'Customer' is not defined; Lagre, SettTimepriser: BC30456 'OpusLanguage' is not a member of 'Norsk'; CheckMotivation, SetCountyLists: BC30311 Value of type 'Customer' cannot be converted to 'Patient'; 32 more with other first errors.
 Option Strict Off
 Option Explicit On
 Imports OPUS.Data

@@ -4,6 +4,7 @@
 ' (Konservering, Endodonti, Protese, Periodontitt, Sykestue, TRRegning_0_Den ...) and OpusNInsuranceSystem (None, Unknown),
 ' VisData/VisData22-25, VisType, VisDatoer20, LstProced/LstProced2/LstKjeveort, GetItemData, CreateGuid, IsFrikortRef15, frmSelect;
 ' and for members of this form that wait here themselves.
+' Re-checked s7-T (with today's forms in): 53 wait, none compiles yet; first errors: lstDekningsgrad08_SelectedIndexChanged, InitForm14 ...: BC30451 'FillNoBehForm' is not declared; TDBGrid_DoubleClick, lstDato_Click ...: BC30451 'VisData22' is not declared; lstDekningsgrad_SelectedIndexChanged, optType_CheckedChanged ...: BC30451 'VisType' is not declared; VisType24, VisType15: BC30456 'BroF' is not a member of 'Norsk.OpusNRefType15'; 28 more with other first errors.
 Imports ADODB
 Imports C1.Win.C1TrueDBGrid
 Imports OPUS.Original.frmNOTrygdRegning

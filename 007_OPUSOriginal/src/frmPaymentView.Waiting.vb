@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frmPaymentView's pieces; each waits for what the note above it names (its first error).
+' Re-checked s7-T (with today's forms in): 6 wait, none compiles yet; first errors: GetCheckedSettings, cmdSettings_Click: BC30456 'AccountFrmSettings' is not a member of 'SettingGroup'; HentData: BC30451 'EnPayment' is not declared; cmdPrint_Click: BC30456 'OpenDocument' is not a member of 'PrintType'; frmPaymentView_Load: BC30451 'GetCheckedSettings' is not declared; 1 more with other first errors.
 Option Strict Off
 Option Explicit On
 

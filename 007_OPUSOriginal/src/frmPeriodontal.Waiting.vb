@@ -1,4 +1,5 @@
 ' Left out: members of frmPeriodontal moved unchanged out of its pieces (the file each names); each waits for the first error named above it.
+' Re-checked s7-T (with today's forms in): 80 wait, none compiles yet; first errors: ts0_Click, ts4_Click ...: BC30456 'EnumStatus' is not a member of 'ParodGraph'; tsBlood_Click, ts11_Click ...: BC30456 'EnumGraphStatus' is not a member of 'ParodGraph'; tsVisualteeth_Click, tsBarchart_Click ...: BC30451 'ChangeView' is not declared; ShowSelectedTooth, ShowNumbersChart ...: BC30456 'Pocket' is not a member of 'BTooth'; 57 more with other first errors.
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic

@@ -1,4 +1,5 @@
 ' Left out: members of frmPeriodontalOptions moved unchanged out of its pieces (the file each names); each waits for the first error named above it.
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: cmdOK_Click: BC30456 'BackColorHistory' is not a member of 'ParodSettings'; frmPeriodontalOptions_Load: BC30456 'BackColorChart1' is not a member of 'ParodSettings'.
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic

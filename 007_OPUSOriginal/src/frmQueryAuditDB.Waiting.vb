@@ -1,4 +1,5 @@
 ' Left out (frm* and the *.Waiting.vb pattern): members moved unchanged out of frmQueryAuditDB.vb. GetLogins: 'Permission' is ambiguous between the imported OpusGlobal (its Permission property) and OPUS.Main (the enum), and Permission.AuditLog stands nowhere; frmQueryAuditDB_Load calls GetLogins, and compares the audit's state with Data.Main.ConnectionState.Init, which stands nowhere (written under OPUS.Data.Main it makes ConnectionState ambiguous with System.Data's in 018's files).
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: frmQueryAuditDB_Load: BC30456 'ConnectionState' is not a member of 'OPUS.Data.Main'; GetLogins: BC30561 'Permission' is ambiguous, imported from the namespaces or types 'OPUS.Global.OpusGlobal, OPUS.Main'.
 #Region "Imports"
 
 Imports ADODB

@@ -1,6 +1,7 @@
 ' Left out: members moved unchanged out of frmRptTHD's pieces; each waits for what its note names (the Libretto, Child2011 and Symfoni
 ' XML generators of 022 (LibrettoXmlGenerator, Child2011USXmlGenerator, Child2011EPIXmlGenerator, SymfoniXmlGenerator, LibrettoVersion)
 ' stand nowhere, and their callers do not tell the XML they write).
+' Re-checked s7-T (with today's forms in): 17 wait, none compiles yet; first errors: HentData, TransferChild2011US: BC30561 'Application' is ambiguous, imported from the namespaces or types 'OPUS.Rome.Service, System.Windows.Forms'; LibrettoExportDocumentPrepared: BC30590 Event 'DocumentPrepared' cannot be found; TransferLibretto: BC30002 Type 'LibrettoVersion' is not defined; field:Friend WithEvents _symfoniXmlGenerator A: BC30002 Type 'OPUS.Data.Dental.Symfoni.SymfoniXmlGenerator' is not defined; 12 more with other first errors.
 Partial Friend Class frmRptTHD
     ' From frmRptTHD.vb: BC30002 Type 'OPUS.Data.Dental.Child2011.Child2011USXmlGenerator' is not defined (022's XML generators stand nowhere)
     Friend WithEvents _Child2011USXmlGenerator As OPUS.Data.Dental.Child2011.Child2011USXmlGenerator

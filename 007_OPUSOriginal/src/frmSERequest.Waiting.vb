@@ -1,4 +1,5 @@
 ' Left out: members of frmSERequest moved unchanged out of its pieces (the file each names); each waits for the first error named above it.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: cmdSave_Click: BC30451 'SaveData' is not declared.
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frmSnomedToothHealthStatus.2.vb and SnomedToothHealthStatus.frm.vb; they wait for 022's Libretto/Child2011 XML generators (LibrettoXmlGenerator, Child2011USXmlGenerator, Child2011EPIXmlGenerator stand nowhere; their callers do not tell the XML they write).
+' Re-checked s7-T (with today's forms in): 8 wait, none compiles yet; first errors: field:Private WithEvents _Child2011EPIXmlGener: BC30002 Type 'Child2011EPIXmlGenerator' is not defined; field:Private WithEvents _librettoXmlGenerator: BC30002 Type 'LibrettoXmlGenerator' is not defined; LibrettoExportStatusUpdated: BC30590 Event 'StatusUpdated' cannot be found; field:Private WithEvents _Child2011USXmlGenera: BC30002 Type 'Child2011USXmlGenerator' is not defined; 4 more with other first errors.
 Partial Friend Class frmSnomedToothHealthStatus
 
     Private WithEvents _librettoXmlGenerator As LibrettoXmlGenerator

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frmSplitAmount.vb; they wait for left-out module code (modCAT.RegCAT in modCAT.Forms.vb) and what stands nowhere (GetAutoReadSettings).
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: RegFaktBet: BC30451 'GetAutoReadSettings' is not declared; cmdPay_Click: BC30451 'RegFaktBet' is not declared.
 Option Strict Off
 Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

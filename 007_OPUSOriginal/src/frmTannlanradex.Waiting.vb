@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frmTannlanradex's pieces; each waits for what its note names.
+' Re-checked s7-T (with today's forms in): 10 wait, none compiles yet; first errors: cboGeneral_SelectedIndexChanged, cboTechnical_SelectedIndexChanged ...: BC30451 'UpdateAbonnemangRisk' is not declared; ActorChanged, VelgPB_Click: BC30451 'SettData' is not declared; OpenRiskReport: BC30456 'TannlanradexRiskEntry' is not a member of 'ExternalServiceValidFor'; SettData: BC30456 'SetCPIindex' is not a member of 'THStatBas'; 2 more with other first errors.
 Partial Friend Class frmTannlanradex
     ' From frmTannlanradex.frm.2.vb: BC30456 'SetCPIindex' is not a member of 'THStatBas' (no code stores the CPI index of the six sextants that it unpacks)
 	Private Sub SettData()

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frmTrygdRef.frm.vb; they wait for what stands nowhere (HentTrygd, FinnTKPID, ActorType.PatientPatientAndSupplier) and for left-out module code (POST.FinnPoststed/KommNavnAvKommnr/KommNavnAvPostnr in Post.Forms.vb).
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: cmdGet2_Click, cmdGet_Click: BC30456 'PatientPatientAndSupplier' is not a member of 'ActorType'; frmTrygdRef_Load: BC30451 'HentTrygd' is not declared.
 Option Strict Off
 Option Explicit On
 Imports OPUS.UI.General

@@ -1,4 +1,5 @@
 ' Left out (frm* and the *.Waiting.vb pattern): members moved unchanged out of frmUtskriftFakturor.vb. cmdPrint_Click: PrintDFaktura stands nowhere (PrintInvoice, PrintDelFaktura, PrintFaktura wait in left-out modFaktura *.Forms.vb pieces); mnuChangeDueDate_Click: Balanse stands nowhere; ExportToSvea: Facade.Economy.InvoiceExport stands nowhere; ValidatePatientMobile: ActorTypeEnum stands nowhere; ValidateInvoiceData: modFaktura.ValidateInvoiceData waits in InngGiro2.Waiting.vb's reasons (stands nowhere); mnuChangeDueDate_Popup, cmdInvoiceExport_Click and GetValidationNote call these.
+' Re-checked s7-T: mnuChangeDueDate_Click and mnuChangeDueDate_Popup (frmUtskriftFakturor.vb) came back. 6 wait; first errors: ExportToSvea: BC30451 'InvoiceExport' is not declared; cmdPrint_Click: BC30451 'PrintDFaktura' is not declared; ValidatePatientMobile: BC30451 'ActorTypeEnum' is not declared; ValidateInvoiceData: BC30456 'ValidateInvoiceData' is not a member of 'modFaktura'; GetValidationNote: BC30451 'ValidatePatientMobile' is not declared; cmdInvoiceExport_Click: BC30451 'ExportToSvea' is not declared.
 Option Strict Off
 Option Explicit On
 Imports log4net

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frm_KjOrtBehAvtale.*.vb; each waits for what its note names.
+' Re-checked s7-T (with today's forms in): 4 wait, none compiles yet; first errors: PrintOgOppdater: BC30451 'PrintDFaktura' is not declared; FakturaReg: BC30456 'enmNummerSerie' is not a member of 'MainOpus'; cmdPrintTexts_Click: BC30002 Type 'frmChoosePrintingText' is not defined; cmdOK_Click: BC30451 'FakturaReg' is not declared.
 Option Strict Off
 Option Explicit On
 Imports OPUS.UI.General

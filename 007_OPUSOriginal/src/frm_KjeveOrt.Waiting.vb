@@ -1,4 +1,5 @@
 ' Left out: frm_KjeveOrt members moved unchanged out of its pieces; each waits for what its note names.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: cmdKasus_Tilbakemeld_Click: BC30451 'PrintTilbakeMeld' is not declared.
 
 Partial Friend Class frm_KjeveOrt
     ' From frm_KjeveOrt.frm.2.vb; waits for: 'PrintTilbakeMeld' is not declared (modKjOrt.Forms.vb: PasVelgRS is a Sub where it takes its value)

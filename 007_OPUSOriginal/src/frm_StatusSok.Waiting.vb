@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of frm_StatusSok.vb; each waits for what its note names.
+' Re-checked s7-T (with today's forms in): 4 wait, none compiles yet; first errors: GetColumnSettings, cmdSettings_Click: BC30451 'OpusSettingGroup' is not declared; cmdExcel_Click: BC30451 'ExcelHelper' is not declared; frm_StatusSok_Load: BC30451 'GetColumnSettings' is not declared.
 
 Partial Public Class frm_StatusSok
     ' From frm_StatusSok.vb: ExcelHelper stands nowhere in 007 or 022 (032's LicenseProfileUI names OPUS.BusinessLogic.Helpers.ExcelHelper, which stands nowhere either)

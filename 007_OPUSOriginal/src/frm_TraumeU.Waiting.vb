@@ -1,4 +1,5 @@
 ' Left out: frm_TraumeU members moved unchanged out of its pieces; each waits for what its note names.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: cmdOK_Click: BC30002 Type 'SnomedCTStat' is not defined.
 
 Partial Friend Class frm_TraumeU
     ' From frm_TraumeU.7.vb; waits for: Type 'SnomedCTStat' is not defined (stands nowhere; Journal, clsPerio, BPerios and frmJrLinje wait for it too)

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of modAutoReader.vb; they wait for the forms/reports frmAutoRead, rptAutoRead (issues 14, 15); members of left-out code BAutoReadHeaders, DisplayErrorMessage, FileCreatedDate, FileNo, FileReadDate, GetRemitFileLines, IdentifySection, IdentifySystem, LogEndedAutoReading, LogInfo, PaymentFileSystem, ReadHeaderInfo, ReadRecord, ReadSection, SaveData, System_Renamed, UpdateFileStatus, modAutoReader; what stands nowhere: MakeDate.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: ReadFile: BC30002 Type 'frmAutoRead' is not defined.
 Imports System.IO
 Imports log4net.Config
 Imports log4net

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of modFaktura.12.vb; they wait for the forms/reports rptDPurring (issues 14, 15); members of left-out code FinnPoststed, FinnTekst, PrintFInvoice, PrintReport.
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: PrintDPurring: BC30451 'pPurring' is not declared; PrintInvoice: BC30451 'PrintFInvoice' is not declared.
 Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 

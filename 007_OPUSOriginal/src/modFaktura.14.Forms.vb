@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of modFaktura.14.vb; PrintFInvoice waits for the report rptFFaktura (stands nowhere), SaveOCR, PrintType.BillPrinterStandardA4/A5 (stand nowhere) and its addressHistory local.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: PrintFInvoice: BC30002 Type 'rptFFaktura' is not defined.
 Imports System.Data.SqlClient
 Imports TSystem.Common
 Imports OPUS.UI.General

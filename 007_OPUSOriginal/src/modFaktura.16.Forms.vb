@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFaktura.16.vb; they wait for the forms/reports rptSamling99 (issues 14, 15); members of left-out code FinnPoststed, PlombenOK, PrintReport, PrintTVRToFile.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: PrintSaml99: BC30456 'Samlingsrakning' is not a member of 'PrintType'.
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFaktura.17.vb; they wait for members of left-out code PrintFaktura, PrintFakturaIs, PrintInvoice.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: CreateInterestInvoice: BC30002 Type 'frmInterestInvoice' is not defined.
 Imports ADODB
 Imports Rallavik.AutoReader
 Imports OPUS.UI.General

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of modFaktura.2.2.vb; they wait for the forms/reports rptIsDelFaktura (issues 14, 15); members of left-out code FinnTekst, PrintReport; what stands nowhere: Day.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: PrintDelFakturaIs: BC30451 'SaveOCR' is not declared.
 Imports Infragistics.Win.UltraWinGrid
 Imports OPUS.Data
 Imports OPUS.Data.Main

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFaktura.2.vb; they wait for the forms/reports rptSPurring (issues 14, 15); members of left-out code GenerateReportTextQuery, GetFSkattesedelText, MakeOCR, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: PrintSBankPurring: BC30456 'SPurringReport' is not a member of 'PrintType'.
 Imports ActiveReports.Export.Pdf
 Imports OPUS.Resources
 Imports OPUS.BUS.ERecept

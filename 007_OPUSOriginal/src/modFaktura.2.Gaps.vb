@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFaktura.2.vb; they wait for what stands nowhere: OPUSKunde.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: GenerateReportTextQuery: BC30456 'OPUSKunde' is not a member of 'MinorApplicationType'.
 Imports ActiveReports.Export.Pdf
 Imports OPUS.Resources
 Imports OPUS.BUS.ERecept

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFaktura.3.vb; they wait for the forms/reports rptFaktura (issues 14, 15); members of left-out code FinnTekst, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: PrintFaktura: BC30451 'SaveOCR' is not declared.
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 Imports Microsoft.VisualBasic.Compatibility

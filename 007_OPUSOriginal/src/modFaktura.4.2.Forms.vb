@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFaktura.4.2.vb; they wait for the forms/reports rptSDelfaktura, rptSPurring_KI (issues 14, 15); members of left-out code CompanyName, CreatePersonalNumber, FinnTekst, GenerateReportTextQuery, GetFSkattesedelText, MakeOCR, PASIENT, PrintReport; what stands nowhere: Day.
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: PrintSBankPurringKI: BC30451 'TypeAvRykk' is not declared; PrintSDelBankFaktura: BC30451 'PrintPatientDetails' is not declared.
 Imports OPUS.UI.General
 Imports OPUS.[Global]
 Imports log4net

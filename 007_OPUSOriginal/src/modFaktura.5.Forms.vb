@@ -1,5 +1,6 @@
 Option Strict Off
 ' Left out: members moved unchanged out of modFaktura.5.vb; they wait for the forms/reports rptFaktura, rptSDelfaktura, rptSDelfaktura_KI, rptSFaktura_KI (issues 14, 15); members of left-out code CreatePersonalNumber, FinnTekst, Flater, GetFSkattesedelText, MakeOCR, PASIENT, PrintReport, PrintSDelBankFaktura; what stands nowhere: Day.
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: PrintSDelfaktura, PrintSDelFakturaKI: BC30456 'PasVelgSimple' is not a member of 'PASIENT'; PrintSFakturaKI: BC30456 'PrintTestRejected' is not a member of 'PrintType'.
 Imports OPUS.Data
 Imports OPUS.BusinessLogic.DA
 Imports System.Data.Common

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of modFaktura.6.vb; they wait for the forms/reports rptFaktura, rptIsGreidslusedill (issues 14, 15); members of left-out code CreatePersonalNumber, FinnTekst, PrintReport; what stands nowhere: FirstName, LastName. (PrintFakturaIs is back in modFaktura.6.vb, s7-L.)
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: PrintGiroIs: BC30451 'SaveOCR' is not declared.
 Imports Microsoft.VisualBasic.DateAndTime
 Imports OPUS.UI.General
 Imports OPUS.[Global]

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFaktura.8.vb; they wait for the forms/reports rptSPurring, rptSPurring_KI (issues 14, 15); members of left-out code CompanyName, GenerateReportTextQuery, GetFSkattesedelText, MakeOCR, PrintReport, PrintSBankPurringKI.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: PrintSPurringKI: BC30456 'PurrePrint' is not a member of 'PrintType'.
 Imports ADODB
 Imports DataDynamics.ActiveReports
 Imports Microsoft.VisualBasic.Compatibility

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFaktura.9.vb; they wait for the forms/reports rptIsKvittering, rptIsMinikvittering, rptMinikvittering, rptTVR99 (issues 14, 15); members of left-out code HentRapportTekst, PrintReport, PrintTVRLines.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: PrintTVR99: BC30456 'ReReport' is not a member of 'PrintType'.
 Imports VB = Microsoft.VisualBasic
 Imports System.IO
 Imports Microsoft.VisualBasic.Compatibility

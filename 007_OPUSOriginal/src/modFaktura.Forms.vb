@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of modFaktura.vb; they wait for the forms/reports rptDelFaktura (issues 14, 15); members of left-out code FinnTekst, PrintReport; what stands nowhere: Day.
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: PrintDelFaktura: BC30456 'modFaktura_Label14_Text' is not a member of 'OPUS.Original.My.Resources'; PrintFakturaOversikt: BC30456 'Setup' is not a member of 'PrintType'.
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General
 

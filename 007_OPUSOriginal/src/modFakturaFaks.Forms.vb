@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFakturaFaks.vb; they wait for members of left-out code CompanyName, GenerateReportTextQuery, PrintReport.
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: PrintPurringIs: BC30451 'SaveOCR' is not declared; PrintPurring: BC30390 'modAReports.Private Function GenerateReportTextQuery(queryType As Integer, selectedBusiness As Worker) As Object' is not accessible.
 Imports ADODB
 Imports System.Data.SqlClient
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modFinsk.vb; they wait for the forms/reports Journal, Sv127Report, rptFDoctorCertificate, rptFDoctorCertificate2, rptFiKelaSV126, rptFiKelaSV126_1015, rptFiKelaSV127, rptFiKelaSV127_0117, rptFiKelaSV3SHS, rptFiKelaSV3SHS_1015 (issues 14, 15); members of left-out code clsKelaTVR.PrintKela (clsKelaTVR.Forms.vb), CreateFinnishSSN, FromDateToUseKelaReportVersion0117, FromDateToUseKelaReportVersion1015, PrintInvoice, PrintReport, SettX, modFinsk; what stands nowhere: Day, EArchiveFunctions, rptFiSV3_1015.
 ' Re-checked s6-e4 (clsKelaTVR.PrintKela builds now, and with it FIKelaPrintAll and PrintFDoctorCert): SetEArchiveFinlandData waits for 032's EArchiveFunctions, AddSV3_1015_SecondPage for Patient.PhoneMobile, FiPrintAll for PrintInvoice.
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: SetEArchiveFinlandData: BC30002 Type 'EArchiveFunctions' is not defined; AddSV3_1015_SecondPage: BC30456 'PhoneMobile' is not a member of 'Patient'; FiPrintAll: BC30451 'PrintInvoice' is not declared.
 Imports ADODB
 Imports DataDynamics.ActiveReports
 Imports Rallavik.UI.ExtendedTreeView

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modGeneral.vb; they wait for the forms/reports rptAutoRead (issues 14, 15).
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: PrintReport: BC30002 Type 'rptAutoRead' is not defined.
 Imports OPUS.UI.General
 
 Partial Module modGeneral

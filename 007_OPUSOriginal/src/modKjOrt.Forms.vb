@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modKjOrt.vb; they wait for PasVelgRS, a Sub where PrintTilbakeMeld/PrintKasus take its value (re-checked s6-e: PrintBehAvtale, PrintJournalList and the three list prints compile and stand in modKjOrt.vb again; s7-p: StartKjeveOrt too, with the form frm_KjeveOrt).
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: PrintTilbakeMeld, PrintKasus: BC30491 Expression does not produce a value.
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.Kassa
 

@@ -1,4 +1,5 @@
 ' Left out: members of modMovement moved unchanged out of its pieces (the file each names); each waits for the first error named above it.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: DoMove: BC30456 'opExBop' is not a member of 'clsGraphicTeeth.EnumExamineType'.
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modPerio.vb; PrintPerio and PrintParod wait for clsPerio's print members (clsPerio.Forms.vb). s7-k: StartPerio builds again in modPerio.vb.
+' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: PrintPerio: BC30456 'PrintEpicriseVisualTeeth' is not a member of 'clsPerio'; PrintParod: BC30456 'PrintParod' is not a member of 'clsPerio'.
 Imports ADODB
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General

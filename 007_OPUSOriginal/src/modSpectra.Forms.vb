@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of modSpectra.vb; they wait for the forms/reports frmSpectra (issues 14, 15).
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: ScoWindowProc: BC30451 'frmSpectra' is not declared.
 
 Partial Module modSpectra
     ''' <summary>

@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of modTestFile.vb; they wait for the forms/reports frmCreateTestFile (issues 14, 15).
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: CreatePaymentFile: BC30002 Type 'frmCreateTestFile' is not defined.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module modTestFile

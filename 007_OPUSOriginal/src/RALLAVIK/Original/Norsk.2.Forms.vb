@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of Norsk.2.vb; they wait for the forms/reports rptNoTSamleregning15 (issues 14, 15); members of left-out code PrintReport, RolledBackRecord; what stands nowhere: Kassa.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoSamleregning15: BC30456 'ExportAndPrint' is not a member of 'PrintType'.
 Imports OPUS.Original
 Imports System.Runtime.InteropServices
 Imports ADODB

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Left out: members moved unchanged out of Norsk.vb; they wait for the forms/reports rptNoTRegningOrto, rptNoTRegningOrto07 (issues 14, 15); members of left-out code KommNavnAvKommnr, KommNavnAvPostnr, PrintReport.
+' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: SkrivNoTrygdRegnOrto: BC30389 'OPUS.Original.rptNoTRegningOrto07.Detail' is not accessible in this context because it is 'Private'.
 Imports OPUS.Original
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
