@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of InngGiro2.*.vb; they wait for the form that stands nowhere RegBet (register a payment: nothing tells what it saves), for left-out forms (032's frmExportedInvoiceHistory, left out of 032 for Facade.Economy/Facility), for left-out module code (modFaktura's Print*/ValidateInvoiceData, JOURNAL1.pAterforJournal/CreditFeesForCredicare, UpgradeSupport.PasVelg) and for what stands nowhere (ExcelHelper, CheckValidInvoiceData, ContainsIllegalStatus, GetInvoicesMissingOcr, IsOcrSettingEnabled, MenuAction, OPUS.Main.ActiveBusiness, the InvoiceExport controller's row, fee and batch members (GetInvoiceRowsOnInvoiceIDs, HasInvoiceRemainderFee, ExportInvoices, DeleteExportBatch ...)); s7-N: the load path, the option handlers and the due-date change came back.
+' Re-checked s7-T: GetBlidsAccordingToLicenseProfile (InngGiro2.vb) came back. 30 wait; first errors: AKontoBetPB_Click, TapPB_Click, FullBetPB_Click ...: BC30002 Type 'RegBet' is not defined; AddOcrWhenMissing, CanExportInvoices: BC30451 'GetInvoicesMissingOcr' is not declared; RollbackFeesForCredicare, ListInvoicesWithReminderFees: BC30456 'HasInvoiceRemainderFee' is not a member of 'InvoiceExportController'; HistPB_Click, Elderix: BC30451 'OpenExportedInvoiceHistory' is not declared; mUndoExport_Click: BC30451 'MenuAction' is not declared; DeleteExportSvea: BC30456 'GetExportetBatchGUID' is not a member of 'InvoiceExportController'; 17 more with other first errors.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Class InngGiro2
@@ -712,20 +713,6 @@ ERR_SS_RightClick:
             Me.HandleError(ex)
         End Try
 	End Sub
-
-    Private Function GetBlidsAccordingToLicenseProfile() As List(Of Integer)
-        Dim businessIdList As New List(Of Integer)
-        If GlbExportInvoicePerOrganisationLicense Then
-            businessIdList = InvoiceExport.GetExportingBlids(pubEID)
-            ' The warning does not stop the caller, which goes on with an empty id list.
-            If businessIdList.Count < 1 Then
-                UserMessage.ShowWarning(Me, LoadResString("strWarningNoActiveOrganisation"))
-            End If
-        ElseIf GlbExportInvoicePerBusinessLicense Then
-            businessIdList.Add(pubCID)
-        End If
-        Return businessIdList
-     End Function
 
     Private Sub mExportSelected_Click(ByVal sender As Object, ByVal e As EventArgs)
         Try

@@ -1,5 +1,5 @@
-' Left out: members moved unchanged out of Service.vb; they wait for the forms/reports and members named below (issues 14, 15). Avtrykk, CfgSkolekrets, frmCfgBehJr, frm_rptTekster, frmVelgKrets, frmSelect, frmTimepriser, frm_BehGrupper, frmPasientStat, frmTannlegevakt, frmOpJour, frmRptFDoctorCert2, RPTRegn and frm_VelgDiagnose build now, and (s6-f) frm_RptJourLabel, frm_JournalStat, frmArbStasjon, frmAnnouncement, frmFritekstjournal, frmDefTrygd (their members stand in Service.Screens.vb). Still waiting: FKassen, Notatblokk, Utestående, frmAbonn, frmAnnouncementSearch, frmCfgAccLink, frmDigitalNorrador, frmHenvList, frmOmsetn, frmOmsetn2, frmPaymentView, frmRptTHD, frmTannlanradex, frmUtskriftFakturor, rptTilbud; members of left-out code AdminAuditDB, CDR, Dimaxis, GetCompensationSumTVR2008, OKToOpenBalance, QueryAuditDB, RollBackTVR, SkrivNoSamleregning*, SkrivNoTrygdRegnAnnen, SkrivNoTrygdSkjema*, SkrivNoTrygdSoknadYrkesskade, StartBetaling, StartFakturering, StartNorrador, StartPerio, StartPreRequest; what stands nowhere: Balanse.
-' Re-checked s6-e4 (GetSESubscriptionForm, PrintTilbud, PrintIA130008/IA050620_09, Open/CloseImagingSoftware and GetDentalCompensationSumTVR2008 build now and stand in Service.vb): GetSETVRForm waits for FKassen.cmdDebiter_Click, OpenPeriodontal for StartPerio, OpenSERequest for StartPreRequest, the IA prints for SkrivNoSamleregning/08/09, SkrivNoTrygdRegnAnnen and SkrivNoTrygdSkjema/08, RollBackTVR2008 for RollBackTVR, the others for their forms.
+' Left out: members moved unchanged out of Service.vb; each waits for the first error named here (re-checked s7-T against today's build, with the forms of s4-s7 in: Notatblokk, Utestående, frmOmsetn/frmOmsetn2, frmPaymentView, frmHenvList, frmRptTHD, frmTannlanradex, frmCfgAccLink, frmDigitalNorrador, frmUtskriftFakturor, frmAbonn, FKassen ... build, and the members that open them stand in Service.vb/Service.Screens.vb).
+' Still waiting: GetSETVRForm for FKassen.cmdDebiter_Click (stands nowhere); GetChildDentalCareForm for frmAbonn.HentDataBarn (stands nowhere); both OpenInitialBalance for Balanse.Lagre (Balanse stands nowhere); the IA prints for Norsk's left-out SkrivNoSamleregning/08/09 (PrintIA050618, PrintIA050622, PrintIA050622_09/_10), SkrivNoTrygdRegnAnnen (PrintIA050614) and SkrivNoTrygdSkjema/08 (PrintIA050612, PrintIA050620); RollBackTVR2008 for RollBackTVR (left out). s7-T: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient build and stand in Service.vb (their 022 members in IClassicService.Screens.cs).
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
@@ -128,45 +128,9 @@ ErrorHandler:
 
 
 
-    ''' <summary>
-    ''' Same form as GetOutstandingSurvey, switched into another view by the
-    ''' ShowClaimFK_FK65Plus_Patient flag.
-    ''' </summary>
-    Function GetClaimFK_FK65Plus_Patient() As Form Implements BusinessLogic.Interfaces.IClassicService.GetClaimFK_FK65Plus_Patient
-        Try
-            Return New Utestående With {.ShowClaimFK_FK65Plus_Patient = True}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
-    Function GetOutstandingSurvey(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetOutstandingSurvey
-        Try
-            Return New Utestående With {.IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
 
     ' s7-c: GetPaymentSurveyForm and GetTurnOverSurveyForm2 stand in Service.Screens.vb again (frmPaymentView and frmOmsetn2 build).
-    ' s7-c: frmOmsetn and Utestående build now, but not their constructors (frmOmsetn.Waiting.vb: Entity.BILLING, Permission.SEARCH_MASTER_LICENSE, SettingType.SYSTEM and its SetPermissions' rights stand nowhere; Utest_ende.Waiting.vb: SetPermissions' Entity.Order, Permission.ItemApprove/ItemApprove_Link), and frmOmsetn's data load HentData stands nowhere: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient wait for those.
-
-    ''' <summary>
-    ''' The Elderix flag is set in the initializer, before the caller shows the form, so it is already
-    ''' in place when the form loads.
-    ''' </summary>
-    Public Function GetTurnOverSurveyForm(ByVal isStartedFromElderix As Boolean) As Form _
-        Implements BusinessLogic.Interfaces.IClassicService.GetTurnOverSurveyForm
-        Try
-            Return New frmOmsetn With {.IsStartedFromElderix = isStartedFromElderix}
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
+    ' s7-c: frmOmsetn and Utestående build now, but not their constructors (frmOmsetn.Waiting.vb: Entity.BILLING, Permission.SEARCH_MASTER_LICENSE, SettingType.SYSTEM and its SetPermissions' rights stand nowhere; Utest_ende.Waiting.vb: SetPermissions' Entity.Order, Permission.ItemApprove/ItemApprove_Link), and frmOmsetn's data load HentData stands nowhere: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient wait for those. (s7-T: they build now and stand in Service.vb.)
 
 
 

@@ -899,4 +899,40 @@ ErrorHandler:
         Return GetCompensationSumTVR2008(ingKarens, karens)
     End Function
 
+
+    ''' <summary>
+    ''' Same form as GetOutstandingSurvey, switched into another view by the
+    ''' ShowClaimFK_FK65Plus_Patient flag.
+    ''' </summary>
+    Function GetClaimFK_FK65Plus_Patient() As Form Implements BusinessLogic.Interfaces.IClassicService.GetClaimFK_FK65Plus_Patient
+        Try
+            Return New Utestående With {.ShowClaimFK_FK65Plus_Patient = True}
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    Function GetOutstandingSurvey(ByVal isStartedFromElderix As Boolean) As Form Implements BusinessLogic.Interfaces.IClassicService.GetOutstandingSurvey
+        Try
+            Return New Utestående With {.IsStartedFromElderix = isStartedFromElderix}
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The Elderix flag is set in the initializer, before the caller shows the form, so it is already
+    ''' in place when the form loads.
+    ''' </summary>
+    Public Function GetTurnOverSurveyForm(ByVal isStartedFromElderix As Boolean) As Form _
+        Implements BusinessLogic.Interfaces.IClassicService.GetTurnOverSurveyForm
+        Try
+            Return New frmOmsetn With {.IsStartedFromElderix = isStartedFromElderix}
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
 End Class

@@ -1,5 +1,6 @@
 ' Left out: members moved unchanged out of frmOmsetn's pieces; they wait for what each one's note names.
 ' AutomaticEcoReport/RunAutomaticEcoReport: the export kinds OPUS.Main.AutoEcoExport (SieExport, Bellaren) stand nowhere, and nothing calls RunAutomaticEcoReport.
+' Re-checked s7-T: SettOvfFil (frmOmsetn.9.vb) and cmdSettings_Click (frmOmsetn.frm.vb) came back. 45 wait; first errors: CreateSIE, PerformAgressoExport, PrepareSIE ...: BC30451 'HentData' is not declared; Utskrift, ToolStripMenuLandscape_Click, ToolStripMenuHorizontal_Click: BC30057 Too many arguments to 'Private Sub Utskrift(ByRef bExportEvlevan As Boolean)'; FellesOpt_CheckedChanged, KlinikkOpt_CheckedChanged, EgetOpt_CheckedChanged: BC30451 'SetPermissions' is not declared; RunAutomaticEcoReport, AutomaticEcoReport: BC30002 Type 'OPUS.Main.AutoEcoExport' is not defined; Omsetn_Load, cmdHistorik_Click: BC30002 Type 'frmOverfor' is not defined; CreateSIEFromSExport: BC30456 'Path' is not a member of 'SettingType'; 27 more with other first errors; IsInvoiceWithinPeriod (frmOmsetn.17.vb): BC30451 'DatabaseFactory' is not declared there.
 Option Strict Off
 Option Explicit On
 
@@ -5243,24 +5244,6 @@ ErrHandler:
 			HandleError(ex)
 		End Try
 	End Sub
-    ' From frmOmsetn.9.vb: SettOvfFil waits: Type frmCfgAccLink is not defined.
-	Private Sub SettOvfFil()
-        Dim cfgAccLinkForm As frmCfgAccLink = New frmCfgAccLink
-
-		cfgAccLinkForm.ShowDialog()
-
-
-		' The settings dialog can change SieXML, so the transfer caption is refreshed afterwards.
-		If UpgradeSupport.IsEconomyTypePresident OrElse UpgradeSupport.ProgRegn11 OrElse UpgradeSupport.IsBellaren Then
-			Dim accounts As New clsAccounts
-			accounts.GetByAccountingID(pubCID)
-			If accounts.SieXML Then
-				OverførPB.Text = "Skicka till LANVIVIO"
-			Else
-				OverførPB.Text = UpgradeSupport.LoadResString(3371)
-			End If
-		End If
-	End Sub
     ' From frmOmsetn.9.vb: VelgPB_Click waits: HentData is not declared. It may be inaccessible due to its protection level.
     Private Sub VelgPB_Click(eventSender As Object, eventArgs As EventArgs) Handles VelgPB.Click
 
@@ -5587,13 +5570,6 @@ ErrorHandler:
     Private Sub Utskrift(ByRef bExportEvlevan As Boolean)
         ' Prints in landscape unless the caller uses the other overload.
         Utskrift(bExportEvlevan, True)
-    End Sub
-    ' From frmOmsetn.frm.vb: cmdSettings_Click waits: SettOvfFil is not declared. It may be inaccessible due to its protection level.
-    Private Sub cmdSettings_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSettings.Click
-        SettOvfFil()
-        ' The setting is read again after the settings file is edited, so changes take effect
-        ' without reopening the form.
-        GetKassadagbokSetting()
     End Sub
     ' From frmOmsetn.frm.vb: cmdPrint_Click waits: Utskrift is not declared. It may be inaccessible due to its protection level.
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click

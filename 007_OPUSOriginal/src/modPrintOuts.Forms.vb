@@ -1,4 +1,5 @@
 ' Left out: members moved unchanged out of modPrintOuts.vb; they wait for the forms frm_Tekniker, frm_TraumeD, frm_TraumeU, frm_rptJournal (issue 14; PrintEpicrisisEndo and PrintReferrals stand in modPrintOuts.vb again since HenvNy and frm_rptEndo build, s7-b); members of left-out code PrintEpicrisis2, PrintParod, modGeneral.PrintReport; OpusSettingCategory/OpusSettingNumber and PrintType.GENERAL stand nowhere.
+' Re-checked s7-T: PrintTraumaSchemeCompleted, PrintTraumaSchemeDiagnosis and PrintTraumaScheme (modPrintOuts.vb) came back. 5 wait; first errors: PrintEpicrisisGeneral: BC30451 'OpusSettingCategory' is not declared; PrintJourn: BC30002 Type 'frm_rptJournal' is not defined; PrintPatientInfo: BC30455 Argument not specified for parameter 'preview' of 'Public Sub PrintReport(reportId As Integer, reportType As Short, preview As Boolean)'; PrintEpicrisis: BC30451 'PrintEpicrisisGeneral' is not declared; PrintPUL: BC30451 'PrintPatientInfo' is not declared.
 Imports System.Data.SqlClient
 Imports OPUS.BusinessLogic
 Imports OPUS.Data.Main
@@ -7,64 +8,6 @@ Imports OPUS.UI.General
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6.Support
 
 Partial Module modPrintOuts
-  Private Sub PrintTraumaSchemeCompleted()
-    Dim sSQL As String
-    Dim rs As ADODB.Recordset
-
-    sSQL = "SELECT RefTBID FROM Journal WHERE Kode IN (" & 24401 & ") AND PID = " & GLBPID
-    rs = New ADODB.Recordset
-    rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-    If rs.EOF = False Then
-      While rs.EOF = False
-
-        If (rs.Fields("RefTBID").Value <> 0) Then
-
-          Dim FrmTraumU As frm_TraumeU = frm_TraumeU.DefInstance
-
-          FrmTraumU.ID = rs.Fields("RefTBID").Value
-          FrmTraumU.cmdPrint.PerformClick()
-
-          frm_TraumeU.DefInstance = Nothing
-        End If
-
-        rs.MoveNext()
-      End While
-    End If
-
-    rs.Close()
-    rs = Nothing
-
-  End Sub
-
-  Private Sub PrintTraumaSchemeDiagnosis()
-    Dim sSQL As String
-    Dim rs As ADODB.Recordset
-
-    sSQL = "SELECT RefTBID FROM Journal WHERE Kode IN (" & 12101 & ") AND PID = " & GLBPID
-    rs = New ADODB.Recordset
-    rs.Open(sSQL, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-    If rs.EOF = False Then
-      While rs.EOF = False
-
-        If (rs.Fields("RefTBID").Value <> 0) Then
-
-          Dim FrmTraumD As frm_TraumeD = frm_TraumeD.DefInstance
-
-          FrmTraumD.ID = rs.Fields("RefTBID").Value
-          FrmTraumD.cmdPrint.PerformClick()
-
-          frm_TraumeD.DefInstance = Nothing
-        End If
-
-        rs.MoveNext()
-      End While
-    End If
-
-    rs.Close()
-    rs = Nothing
-
-  End Sub
-
   Public Sub PrintJourn()
     Dim rptJournal1 As New frm_rptJournal
     ' Every option is set before PrintJournal, and all six line types, 0 to 5, are included.
@@ -353,12 +296,6 @@ Partial Module modPrintOuts
 
     rs.Close()
     rs = Nothing
-
-  End Sub
-
-  Public Sub PrintTraumaScheme()
-    PrintTraumaSchemeDiagnosis()
-    PrintTraumaSchemeCompleted()
 
   End Sub
 

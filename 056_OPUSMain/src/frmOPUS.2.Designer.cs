@@ -688,6 +688,7 @@ namespace OPUS.Main
             this.mnuTurnoverSurvey.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.O | System.Windows.Forms.Keys.Control)));
             this.mnuTurnoverSurvey.Size = new System.Drawing.Size(248, 22);
             this.mnuTurnoverSurvey.Text = "Turnover Survey";
+            this.mnuTurnoverSurvey.Click += new System.EventHandler(this.mnuTurnoverSurvay_Click);
             // mnuPaymentSurvey
             this.mnuPaymentSurvey.Name = "mnuPaymentSurvey";
             this.mnuPaymentSurvey.Size = new System.Drawing.Size(248, 22);
@@ -719,6 +720,7 @@ namespace OPUS.Main
             this.mnuClaimFK_FK65Plus_Patient.Size = new System.Drawing.Size(248, 22);
             this.mnuClaimFK_FK65Plus_Patient.Text = "ClaimFK_FK65Plus_Patient";
             this.mnuClaimFK_FK65Plus_Patient.Visible = false;
+            this.mnuClaimFK_FK65Plus_Patient.Click += new System.EventHandler(this.mnuClaimFK_FK65Plus_Patient_Click);
             // mnuReconciliation
             this.mnuReconciliation.Name = "mnuReconciliation";
             this.mnuReconciliation.Size = new System.Drawing.Size(248, 22);

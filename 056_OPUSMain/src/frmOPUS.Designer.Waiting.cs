@@ -41,14 +41,10 @@ namespace OPUS.Main
             this.mnuPayEx.Click += new System.EventHandler(this.mnuPayEx_Click);
             // line 697
             this.mnuRivr.Click += new System.EventHandler(this.mnuRivr_Click);
-            // line 706
-            this.mnuTurnoverSurvey.Click += new System.EventHandler(this.mnuTurnoverSurvay_Click);
             // line 723
             this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // line 728
             this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
-            // line 740
-            this.mnuClaimFK_FK65Plus_Patient.Click += new System.EventHandler(this.mnuClaimFK_FK65Plus_Patient_Click);
             // line 746
             this.mnuReconciliation.Click += new System.EventHandler(this.mnuReconciliation_Click);
             // line 752
@@ -278,8 +274,6 @@ namespace OPUS.Main
             this.mnuReportTexts.Click += new System.EventHandler(mnuReportTexts_Click);
             // line 1213
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
-            // line 1221
-            this.galbemexSamhandlingLinkToolStripMenuItem.Click += new System.EventHandler(this.galbemexSamhandlingLinkToolStripMenuItem_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
             // line 1282
