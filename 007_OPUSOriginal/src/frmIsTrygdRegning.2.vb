@@ -119,7 +119,7 @@ Partial Friend Class frmIsTrygdRegning
                 ' Klinikk rows enable a choice in optType and all other treatment types in
                 ' optTypeOrtho. The Refusjon value is used as the array index.
                 Select Case ITT
-                    Case OpusIsTreatmentType.Klinikk
+                    Case OpusIsTreatmentType.Dental
                         If strType > 0 Then optType(CShort(strType)).Enabled = True
                     Case Else
                         If strType > 0 Then optTypeOrtho(CShort(strType)).Enabled = True

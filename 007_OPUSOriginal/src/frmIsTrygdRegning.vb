@@ -83,43 +83,6 @@ Partial Friend Class frmIsTrygdRegning
         MainOpus.GLBString2 = ""
     End Sub
 
-    Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
-        ' The partial-settlement number must be numeric only when partial settlement is checked.
-        ' An empty field fails IsNumeric.
-        If chkDeloppgjør.CheckState = CheckState.Checked And Not IsNumeric(txtDeloppgjørNummer.Text) Then
-            UserMessage.ShowWarning(Me, "Du må angi et tall i feltet for deloppgjørsnummer")
-            Exit Sub
-        End If
-
-        ' A RegnID of 0 means a new invoice. Otherwise the existing invoice is updated in place
-        ' with the selected types.
-        If RegnID = 0 Then
-            If Not Stopp() Then
-                RegnID = NyTrygdRegning(m_DeknType, m_RegnType)
-                ' NyTrygdRegning must return a positive ID before the new invoice is printed.
-                If RegnID > 0 Then
-                    SkrivIsTrygdRegning(RegnID, True)
-                End If
-                ' RegnID goes back to 0 so the form stays in new mode. The next OK creates another
-                ' invoice, and VisTyper refreshes the choices.
-                RegnID = 0
-                VisTyper(SoknID)
-            End If
-        Else
-            If Not Stopp() Then
-                OppdaterTrygdRegning(m_DeknType, m_RegnType, RegnID)
-            End If
-        End If
-    End Sub
-
-    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
-        ' Only a saved invoice (RegnID > 0) can be printed.
-        If RegnID > 0 Then
-            SkrivIsTrygdRegning(RegnID, True)
-        Else
-            UserMessage.ShowWarning(Me, "Intet å skrive ut")
-        End If
-    End Sub
 
     Private Sub cmdTidlKommune_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTidlKommune.Click
         Dim i As Integer
@@ -240,7 +203,7 @@ ErrorHandler:
             .Splits(0).ExtendRightColumn = True
             'kolonnene fylles etter hvert og formateres av Resize
 
-            If BehType = OpusIsTreatmentType.Orthodontics Then
+            If BehType = OpusIsTreatmentType.Ortho Then
                 ' Orthodontics uses column indices 0 to 13 and other types use 0 to 11. These
                 ' match the layouts in ResizeGridCols.
                 intMax = 13
@@ -276,7 +239,7 @@ ErrorHandler:
 
             ' The two layouts order the columns differently. The text column is at index 5 for
             ' orthodontics and at index 8 otherwise.
-            If RefType = OpusIsTreatmentType.Orthodontics Then
+            If RefType = OpusIsTreatmentType.Ortho Then
                 For i = 3 To 13
                     With .Splits(0).DisplayColumns(i)
                         Select Case i
@@ -591,7 +554,7 @@ ErrorHandler:
                 If intRef = 0 Then
                     intRef = i
                 End If
-                If intDeknType = OpusIsTreatmentType.General Then
+                If intDeknType = OpusIsTreatmentType.Dental Then
                     optType(i).Enabled = True
                 Else
                     optTypeOrtho(i).Enabled = True

@@ -72,6 +72,9 @@ namespace OPUS.Data.Main
         // The name 007's Service/Journal pass to CheckIfActorIsSelected for the active customer, a patient (new member).
         cust = Patient,
         // 007's frmMottaHenvisning searches a referring hygienist (read from Customer as the hygienist customers are).
-        Hygieniker = DentalHygienistCustomer
+        Hygieniker = DentalHygienistCustomer,
+        // 007's frmIsTrygdRegning searches the previous dentist and the insurance office under their Norwegian names (new).
+        Tannlege = Dentist,
+        Trygdekontor = SocialInsuranceOffice
     }
 }
