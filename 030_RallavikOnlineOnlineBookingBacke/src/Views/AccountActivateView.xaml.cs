@@ -21,5 +21,13 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Views
         {
             InitializeComponent();
         }
+
+        /// <summary>
+        /// PasswordBox.Password is no dependency property, so the typed password is handed to the connection here.
+        /// </summary>
+        private void PasswordBox_PasswordChanged(object sender, System.Windows.RoutedEventArgs e)
+        {
+            AccountActivateViewModel.ActiveDatabaseConnection.Password = ((PasswordBox)sender).Password;
+        }
     }
 }

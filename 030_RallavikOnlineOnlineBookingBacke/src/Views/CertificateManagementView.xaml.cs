@@ -23,6 +23,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Views
         public CertificateManagementView()
         {
             InitializeComponent();
+            Loaded += (sender, e) => CertificateManagementViewModel.InitializeViewModelCommand.Execute(null);
         }
     }
 }

@@ -14,6 +14,8 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Views
         {
             DataContext = changeAccountInfoViewModel;
             InitializeComponent();
+            // OK sets the dialog's close result (true once the input passes); that closes the dialog with it.
+            changeAccountInfoViewModel.OpenCloseView.PropertyChanged += (sender, e) => DialogResult = changeAccountInfoViewModel.OpenCloseView.WindowCloseResult;
         }
     }
 }

@@ -32,6 +32,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Views
         public ClinicApiPermissionView()
         {
             InitializeComponent();
+            Loaded += (sender, e) => _clinicApiPermissionViewModel.InitializeViewModelCommand.Execute(null);
         }
 
         /// <summary>

@@ -24,6 +24,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Views
         public DatabaseManagementView()
         {
             this.InitializeComponent();
+            Loaded += (sender, e) => DatabaseManagementViewModel.InitializeViewModelCommand.Execute(null);
         }
     }
 }

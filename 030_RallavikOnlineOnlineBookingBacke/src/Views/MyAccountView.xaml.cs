@@ -34,6 +34,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Views
 
         private void MyAccountView_Loaded(object sender, RoutedEventArgs e)
         {
+            MyAccountViewModel.InitializeViewModelCommand.Execute(null);
             MyAccountViewModel.OnLoad();
         }
 

@@ -65,6 +65,27 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Domain.Entities
             }
         }
 
+        public bool HelseNorge
+        {
+            get { return GetPermission(nameof(ClinicApiPermissionType.HelseNorge)).IsGranted; }
+            set
+            {
+                GetPermission(nameof(ClinicApiPermissionType.HelseNorge)).IsGranted = value;
+                RaisePropertyChanged(nameof(HelseNorge));
+            }
+        }
+
+        /// <summary>Stored as "true"/"false", as the permission repository's default of ShowOnlyIntakeForm.</summary>
+        public bool OptinInvoiceDateInUse
+        {
+            get { return bool.TryParse(GetOptinSettings(nameof(SettingType.OptinInvoiceDateInUse)).SettingValue, out var inUse) && inUse; }
+            set
+            {
+                GetOptinSettings(nameof(SettingType.OptinInvoiceDateInUse)).SettingValue = value ? "true" : "false";
+                RaisePropertyChanged(nameof(OptinInvoiceDateInUse));
+            }
+        }
+
         public DateTime? OptinStartupDate
         {
             get
