@@ -502,4 +502,32 @@ Public Class frmExaminationRptFiSv3
         _formModified = True
     End Sub
 
+
+    Private Function PatientIsRegisteredAsVeteran() As Boolean
+        Dim og As OpusGlobal = OpusGlobal.Instance
+        ' The type must be exactly Patient, not a subclass, because GetType is compared with Is.
+        If og.ActiveCustomer.[GetType]() Is GetType(OPUS.Data.Main.Patient) AndAlso CType(og.ActiveCustomer, OPUS.Data.Main.Patient).PatientClass = 3 Then
+            Return True
+        Else
+            UserMessage.ShowInformation(Me, ProjectResources.frmSv3Fi_PatientNotRegisteredVeteran)
+            Return False
+        End If
+    End Function
+
+    Private Sub btnVeteran_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles btnVeteran.CheckedChanged
+        If btnVeteran.Checked Then
+            ' Controls go off while the veteran check may show its message, so nothing from the
+            ' illness list stays selectable.
+            DisableControls()
+            If PatientIsRegisteredAsVeteran() Then
+                EnableControls()
+                SetTreatmentsForVeteran()
+            Else
+                ' Reverting to illness runs the illness handler, which re-enables the controls and
+                ' loads the illness list.
+                btnIllness.Checked = True
+            End If
+        End If
+
+    End Sub
 End Class
