@@ -1,5 +1,5 @@
 ' Left out: members moved unchanged out of frm_KjOrtBehAvtale.*.vb; each waits for what its note names.
-' Re-checked s7-T (with today's forms in): 4 wait, none compiles yet; first errors: PrintOgOppdater: BC30451 'PrintDFaktura' is not declared; FakturaReg: BC30456 'enmNummerSerie' is not a member of 'MainOpus'; cmdPrintTexts_Click: BC30002 Type 'frmChoosePrintingText' is not defined; cmdOK_Click: BC30451 'FakturaReg' is not declared.
+' Re-checked s8-clinical: 3 wait (FakturaReg came back with MainOpus.enmNummerSerie); first errors: PrintOgOppdater: BC30451 'PrintDFaktura' is not declared; cmdPrintTexts_Click: BC30002 Type 'frmChoosePrintingText' is not defined; cmdOK_Click: BC30451 'PrintOgOppdater' is not declared.
 Option Strict Off
 Option Explicit On
 Imports OPUS.UI.General
@@ -8,119 +8,6 @@ Imports Microsoft.VisualBasic.Compatibility
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Friend Class frm_KjOrtBehAvtale
     Inherits OPUS.UI.General.frmBase
-    ' From frm_KjOrtBehAvtale.2.vb: BC30456 'enmNummerSerie' is not a member of 'MainOpus' (the number series stand nowhere)
-    Private Function FakturaReg(ByRef StartTekst As String, ByRef iType As Short) As Integer
-        On Error GoTo Err_Renamed
-
-        Dim strSQL As String
-        Dim FakturaKort As String
-
-        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-
-        Dim ADOTempCon As New ADODB.Connection
-        ADOTempCon.ConnectionString = AdoCon.ConnectionString
-        ADOTempCon.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-        ADOTempCon.Open()
-        ' Every insert and update below shares this transaction, so a failure in any step leaves
-        ' no half-registered invoice. The handler rolls it back.
-        ADOTempCon.BeginTrans()
-
-        FaktNr = MainOpus.HentOgSettNr(MainOpus.enmNummerSerie.Kassaregister, , , ADOTempCon)
-        GLBJrOppdatert = 0
-
-        'Legg til faktura i betalingstabellen
-        strSQL = "INSERT INTO Betaling (BID,RID,PID,Dato,Bel,RestBel,[No],Type,PurreStatus,Forfall,NestePurring,OriginalDueDate) VALUES ("
-        strSQL = strSQL & pubWID & ","
-        strSQL = strSQL & pubCID & ","
-        strSQL = strSQL & GLBPID & ","
-        strSQL = strSQL & DataKonv.sqlDato(Today, , VB6.Format(Now, "HH:MM:SS")) & ","  'Dato
-        If IsNumeric(tAvtBel.Text) Then 'Bel
-            ' Bel and RestBel both get the agreed amount, so the invoice starts fully unpaid. CStr
-            ' follows the current culture, so a decimal comma is swapped for the period SQL
-            ' expects. A non-numeric amount stores 0 in both.
-            strSQL = strSQL & Replace(CStr(CDbl(tAvtBel.Text)), ",", ".") & ","
-            strSQL = strSQL & Replace(CStr(CDbl(tAvtBel.Text)), ",", ".") & ","
-        Else 'Bel
-            strSQL = strSQL & "0" & ","
-            strSQL = strSQL & "0" & ","
-        End If
-        strSQL = strSQL & FaktNr & ","  'FakturaNr
-        strSQL = strSQL & "9" & ","  'Type
-        strSQL = strSQL & "0" & "," 'PurreStatus
-        strSQL = strSQL & DataKonv.sqlDato(cboFDato.Value) & ","
-        ' The next reminder date is the due date plus objWkr.DgForfallTilPurr1 days.
-        strSQL = strSQL & DataKonv.sqlDato(DateAdd(DateInterval.Day, objWkr.DgForfallTilPurr1, cboFDato.Value)) & "," 'NestePurring
-        strSQL = strSQL & DataKonv.sqlDato(cboFDato.Value) & ")" 'Original forfallsdato
-
-        ADOTempCon.Execute(strSQL)
-
-        'Finner siste fakturanummer
-        Dim intRefID As Integer
-        ' This is read on the same connection and inside the same transaction as the Betaling
-        ' insert, so it gives that row's ID. The ID links the journal lines and the invoice
-        ' journal entry to the payment.
-        intRefID = modODBC.sqlGet("SELECT @@IDENTITY", True, ADOTempCon) 'Ref til Opus
-        Dim bolOK As Boolean
-        bolOK = True
-        ' bolOK is True, so OppdatLinjer writes the new Betaling ID into FaktID and not BetID.
-        OppdatLinjer(intRefID, bolOK, ADOTempCon)
-        ' Journal lines with code 29370 that belong to this agreement (RefTBID = ID) are also
-        ' marked invoiced and linked to the payment.
-        ADOTempCon.Execute("UPDATE Journal SET Fakturert = 1, FaktID = " & intRefID & " WHERE Skjult = 0 AND Kode = " & 29370 & " AND CodeX = 1 AND PID = " & GLBPID & " AND RID = " & pubCID & " AND RefTBID = " & ID)
-
-        Dim curSUM As Double
-
-        If IsNumeric(tAvtBel.Text) Then
-            ' curSUM stays 0 when the amount is not numeric. Its sign picks between resource texts
-            ' 5997 and 5998.
-            curSUM = tAvtBel.Text
-        End If
-
-        If curSUM < 0 Then
-            FakturaKort = StartTekst & LoadResString(5997) & " " & LoadResString(36) & " " & FaktNr & ", " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & curSUM
-        Else
-            FakturaKort = StartTekst & LoadResString(5998) & " " & LoadResString(36) & " " & FaktNr & ", " & Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & curSUM
-        End If
-
-        strSQL = "Insert into Journal (PID,Tekst,BID,RID,User_ID,FaktHon,Dato,KODE,Status,Fakturert,FaktID) values ("
-        strSQL = strSQL & GLBPID & ","
-        strSQL = strSQL & "'" & Replace(FakturaKort, "'", "''") & "',"
-        strSQL = strSQL & pubWID & ","
-        strSQL = strSQL & pubCID & ","
-        strSQL = strSQL & OPUS.Global.OpusGlobal.Instance.ActiveUser.UserID.ToString() & ","
-        strSQL = strSQL & Replace(CStr(curSUM), ",", ".") & ","
-        strSQL = strSQL & DataKonv.sqlDato(Today, , VB6.Format(Now, "HH:MM:SS")) & ","
-        strSQL = strSQL & 22000 & ","
-        strSQL = strSQL & "'P'" & ","
-        strSQL = strSQL & "1" & "," 'FAKTURERT
-        strSQL = strSQL & intRefID & ")" 'FaktID
-        ADOTempCon.Execute(strSQL)
-
-        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-        GLBJrOppdatert = 0
-
-        On Error GoTo 0
-
-        ADOTempCon.CommitTrans()
-        ADOTempCon.Close()
-        ADOTempCon = Nothing
-
-        ' The result is the new Betaling ID. On the error path the function is never assigned, so
-        ' it returns 0.
-        FakturaReg = intRefID
-        Exit Function
-
-Err_Renamed:
-        VisErr("FakturaReg")
-        UserMessage.ShowWarning(Me, LoadResString(5999))
-        On Error Resume Next
-        ADOTempCon.RollBackTrans()
-        ADOTempCon.Close()
-        ADOTempCon = Nothing
-        Exit Function
-
-    End Function
-
     ' From frm_KjOrtBehAvtale.5.vb: BC30451 'PrintDelFaktura', 'PrintSDelfaktura', 'PrintDFaktura', 'PrintInvoice', 'PrintDelFakturaIs' are not declared (modFaktura's part-invoice prints wait or stand nowhere)
     ''' <summary>
     ''' Turns invoice BetID into an instalment plan. The invoice update, the instalment rows and
@@ -485,7 +372,7 @@ err_:
 		kjoStr2 = ""
 	End Sub
 
-    ' From frm_KjOrtBehAvtale.frm.vb: BC30451 'FakturaReg' and 'PrintOgOppdater' are not declared (wait above)
+    ' From frm_KjOrtBehAvtale.frm.vb: BC30451 'PrintOgOppdater' is not declared (waits above)
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 
         On Error GoTo err_Renamed
