@@ -227,4 +227,52 @@ Partial Friend Class frm_Tekniker
     End Sub
 #End Region
 
+#Region "The tooth chart (s8-clinical)"
+    ' The tooth pictures Tann(11..48) are chosen with a click (TannValgt, shaded as the small pickers' squares); a button of
+    ' cmdTann gives the chosen teeth its marks, in the order of the form's image list (ImageList1: 0 attachment, 1 clasp,
+    ' 2 screw (implant), 3 attachment and clasp, 4 attachment and screw, 5 all three, 6 screw and clasp, 7 the plain
+    ' tooth; the buttons past the list clear as 7). The marks go to the teeth widget (ctl_Tenner.SettTann: implant,
+    ' attachment, clasp), which LagreData saves with the order; TannKode keeps the button per tooth, as BlankSkjema
+    ' clears it. A right button on a tooth takes its marks off.
+    Private Sub Tann_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Tann.Click
+        Dim i As Short = Tann.GetIndex(eventSender)
+        TannValgt(i) = Not TannValgt(i)
+        Tann(i).BackColor = IIf(TannValgt(i), System.Drawing.SystemColors.ControlDark, System.Drawing.Color.Transparent)
+    End Sub
+
+    Private Sub Tann_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Tann.MouseDown
+        If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then SettTannMerker(Tann.GetIndex(eventSender), 7)
+    End Sub
+
+    Private Sub cmdTann_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTann.Click
+        Dim Index As Short = cmdTann.GetIndex(eventSender)
+        For i As Short = 11 To 48
+            If TannValgt(i) Then
+                SettTannMerker(i, Index)
+                TannValgt(i) = False
+                Tann(i).BackColor = System.Drawing.Color.Transparent
+            End If
+        Next
+    End Sub
+
+    Private Sub SettTannMerker(ByVal i As Short, ByVal Index As Short)
+        If Index > 7 Then Index = 7
+        TannKode(i) = Index
+        TannFeste(i) = (Index = 0 Or Index = 3 Or Index = 4 Or Index = 5)
+        TannKlamme(i) = (Index = 1 Or Index = 3 Or Index = 5 Or Index = 6)
+        TannImp(i) = (Index = 2 Or Index = 4 Or Index = 5 Or Index = 6)
+        ctl_Tenner.SettTann(i, TannImp(i), TannFeste(i), TannKlamme(i))
+        IsDirty = True
+    End Sub
+
+    ' The settings button: the printouts' texts (frm_rptTekster, the technician slip among them), under the business's own
+    ' texts where it keeps them, as the journal's print menu opens it (Journal.mRediger_Click).
+    Private Sub cmdOppsett_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOppsett.Click
+        Dim BLId As Integer = If(OPUS.Global.OpusGlobal.Instance.ActiveBusiness.UseCompanySpecificReportTexts, OPUS.Global.OpusGlobal.Instance.ActiveBusiness.BLID, 0)
+        Using f = New frm_rptTekster(BLId)
+            f.ShowDialog()
+        End Using
+    End Sub
+#End Region
+
 End Class

@@ -50,4 +50,20 @@ Public Class TeknikerFormTests
         End Using
     End Sub
 
+    ' The tooth chart: clicked teeth take the marks of the cmdTann button pressed (4: attachment and screw), and lose their
+    ' choice; a right button on a tooth takes its marks off again.
+    <Fact>
+    Public Sub ChosenTeethTakeTheButtonsMarks()
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Using f As New frm_Tekniker()
+            Dim arr = Function(n As String) CType(GetType(frm_Tekniker).GetField(n, flags).GetValue(f), Boolean())
+            GetType(frm_Tekniker).GetMethod("Tann_Click", flags).Invoke(f, New Object() {f._Tann_16, EventArgs.Empty})
+            GetType(frm_Tekniker).GetMethod("cmdTann_Click", flags).Invoke(f, New Object() {f._cmdTann_4, EventArgs.Empty})
+            Assert.True(arr("TannImp")(16) And arr("TannFeste")(16))
+            Assert.False(arr("TannKlamme")(16) Or arr("TannValgt")(16) Or arr("TannImp")(26))
+            GetType(frm_Tekniker).GetMethod("Tann_MouseDown", flags).Invoke(f, New Object() {f._Tann_16, New Windows.Forms.MouseEventArgs(Windows.Forms.MouseButtons.Right, 1, 0, 0, 0)})
+            Assert.False(arr("TannImp")(16) Or arr("TannFeste")(16))
+        End Using
+    End Sub
+
 End Class
