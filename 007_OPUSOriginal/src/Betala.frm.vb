@@ -235,6 +235,65 @@ Partial Public Class frmJrLinje
 		
 	End Sub
 
+	Private Function SkapaAb(ByRef PID As Integer, ByRef Belop As Double, ByRef Contract_ID As Integer, ByRef startDate As Date) As Integer
+           Dim returnvalue As Integer
+		Try
+			Dim Rs As New ADODB.Recordset
+			Rs.Open("Abonnement", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+			Rs.AddNew()
+			Rs.Fields("Abdato").Value = startDate
+			Rs.Fields("BID").Value = pubWID
+			Rs.Fields("PID").Value = PID
+			Rs.Fields("RID").Value = pubCID
+			' The stored amount is three times the given Belop, e.g. 200 is saved as 600.
+			Rs.Fields("Belop").Value = Belop * 3
+			Rs.Fields("Status").Value = 1
+			
+			' A risk value of -1 is stored as 0.
+			If iRisiko = -1 Then iRisiko = 0
+               ' Care installations keep the value in Risk and leave Gruppe null. All others
+               ' store it in Gruppe and leave Risk null.
+               If OPUS.Global.OpusGlobal.Instance.App.MajorType = OPUS.Main.MajorApplicationType.Care Then
+                   Rs.Fields("Gruppe").Value = System.DBNull.Value
+                   Rs.Fields("Risk").Value = iRisiko
+               Else
+                   Rs.Fields("Gruppe").Value = iRisiko
+                   Rs.Fields("Risk").Value = System.DBNull.Value
+               End If
+			
+			Rs.Fields("Contract_ID").Value = Contract_ID
+               Rs.Fields("InsuranceSystem").Value = Norsk.OpusNInsuranceSystem.System200807
+
+			Rs.Update()
+               ' AbID is read only after Update, so the new row's key exists and the journal
+               ' entry below can link to it as AID. If anything throws before this line, the
+               ' function returns 0.
+               returnvalue = Rs.Fields("AbID").Value
+
+			Dim strSQL As String = pubWID & ","
+			strSQL = strSQL & PID & ","
+			strSQL = strSQL & pubCID & ","
+               strSQL &= OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString & ","
+			strSQL = strSQL & "'Abonnemang, startdatum " & startDate.ToShortDateString & " ',"
+			strSQL = strSQL & 22900 & ","
+			strSQL = strSQL & Rs.Fields("AbID").Value & "," 'Id på Abonnemanget
+			strSQL = strSQL & sqlDato(Now, True) & "," 'Datum
+			strSQL = strSQL & "'U',"
+			strSQL = strSQL & 0 & ","
+               strSQL = strSQL & Norsk.OpusNInsuranceSystem.System200807
+			
+			' The journal row is written only after the subscription row has been saved. If
+			' this insert fails, the subscription stays saved and its AbID is still returned.
+			Call sqlExecute("Insert into Journal (BID,PID,RID,User_ID,Tekst,Kode,AID,Dato,Status,TVR99,InsuranceSystem) values(" & strSQL & ")", 0, True)
+			
+		Catch exp As System.Exception
+               Call VisErr(Me, exp, "frmJrLinje.SkapaAb")
+           Finally
+               SkapaAb = returnvalue
+           End Try
+		
+	End Function
+
 	Private Sub SettDeb()
 		Try
 			Select Case OpusLang

@@ -1,10 +1,10 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of JOURNAL1.2.vb; they wait for members of left-out code UserID; what stands nowhere: DoRefreshDentalForms, GetRightText, SetRefundRateOrthoIs (ShowFordelningText's Icelandic orthodontic rate: no
+' Left out: members moved unchanged out of JOURNAL1.2.vb; they wait for members of left-out code UserID; what stands nowhere: DoRefreshDentalForms, SetRefundRateOrthoIs (ShowFordelningText's Icelandic orthodontic rate: no
 ' Icelandic orthodontic refund rate stands anywhere, so it is not written; modIslandsk's SetRefundRateIs, OpusIsTRRefundText and
 ' OpusIsTRRefundOrthoText stand since s7-L, and a scratch build with a rate in place builds ShowFordelningText, ProcessJournalRow
 ' and IterateJournalRows).
-' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: GetISO3950SiteText: BC30451 'GetRightText' is not declared; SetNewTooth: BC30455 Argument not specified for parameter 'sender' of 'Public Overloads Sub DoRefreshDentalForms(sender As Object,; ShowFordelningText: BC30451 'SetRefundRateOrthoIs' is not declared.
+' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: SetNewTooth: BC30455 Argument not specified for parameter 'sender' of 'Public Overloads Sub DoRefreshDentalForms(sender As Object,; ShowFordelningText: BC30451 'SetRefundRateOrthoIs' is not declared.
 Imports OPUS.General
 Imports System.Reflection
 Imports OPUS.Global
@@ -12,34 +12,6 @@ Imports OPUS.BusinessLogic.Migrated.OPUS.General
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module JOURNAL1
-    Public Function GetISO3950SiteText(ByVal site As ISO3950Site) As String
-        Dim res As String
-        ' The site value is padded to two digits. For example, a value of 3 gives "03 - " followed
-        ' by the site text.
-        res = VB6.Format(site, "00")
-
-        Select Case site
-            Case ISO3950Site.FM : res = res & " - " & GetRightText(LoadResString("strISO3950_00"))
-            Case ISO3950Site.UA : res = res & " - " & GetRightText(LoadResString("strISO3950_01"))
-            Case ISO3950Site.LA : res = res & " - " & GetRightText(LoadResString("strISO3950_02"))
-            Case ISO3950Site.URS : res = res & " - " & GetRightText(LoadResString("strISO3950_03"))
-            Case ISO3950Site.UCS : res = res & " - " & GetRightText(LoadResString("strISO3950_04"))
-            Case ISO3950Site.ULS : res = res & " - " & GetRightText(LoadResString("strISO3950_05"))
-            Case ISO3950Site.LLS : res = res & " - " & GetRightText(LoadResString("strISO3950_06"))
-            Case ISO3950Site.LCS : res = res & " - " & GetRightText(LoadResString("strISO3950_07"))
-            Case ISO3950Site.LRS : res = res & " - " & GetRightText(LoadResString("strISO3950_08"))
-            Case ISO3950Site.UR : res = res & " - " & GetRightText(LoadResString("strISO3950_10"))
-            Case ISO3950Site.UL : res = res & " - " & GetRightText(LoadResString("strISO3950_20"))
-            Case ISO3950Site.LL : res = res & " - " & GetRightText(LoadResString("strISO3950_30"))
-            Case ISO3950Site.LR : res = res & " - " & GetRightText(LoadResString("strISO3950_40"))
-            ' The NA entry replaces the code prefix with its text alone. Unknown values give an
-            ' empty string.
-            Case ISO3950Site.NA : res = GetRightText(LoadResString("strISO3950_None"))
-            Case Else : res = ""
-        End Select
-
-        Return res
-    End Function
 
     Public Function ShowFordelningText(ByVal bShowTVR As Boolean, ByVal varFordeling As String, ByVal varDebitering As String, ByVal bForhojdErs As Boolean, ByVal varTakstNr As String, ByVal varRefusjon As Short, Optional ByVal InsuranceSystem As Norsk.OpusNInsuranceSystem = Norsk.OpusNInsuranceSystem.NoDefined, Optional ByVal iPriceType As Short = 0, Optional examinationInterval As Short = 0, Optional xRayLabbPurpose As Boolean? = Nothing) As String
         Dim strYRecept As String = ""

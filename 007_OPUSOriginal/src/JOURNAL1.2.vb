@@ -122,4 +122,90 @@ TestBoolen:
             End If
         Next X
     End Function
+
+    ' GetRightText is 022's OPUS.General.Functions.GetRightText, as the competing copy (JOURNAL1.6.vb) names it (s8).
+    Public Function GetISO3950SiteText(ByVal site As ISO3950Site) As String
+        Dim res As String
+        ' The site value is padded to two digits. For example, a value of 3 gives "03 - " followed
+        ' by the site text.
+        res = VB6.Format(site, "00")
+
+        Select Case site
+            Case ISO3950Site.FM : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_00"))
+            Case ISO3950Site.UA : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_01"))
+            Case ISO3950Site.LA : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_02"))
+            Case ISO3950Site.URS : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_03"))
+            Case ISO3950Site.UCS : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_04"))
+            Case ISO3950Site.ULS : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_05"))
+            Case ISO3950Site.LLS : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_06"))
+            Case ISO3950Site.LCS : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_07"))
+            Case ISO3950Site.LRS : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_08"))
+            Case ISO3950Site.UR : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_10"))
+            Case ISO3950Site.UL : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_20"))
+            Case ISO3950Site.LL : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_30"))
+            Case ISO3950Site.LR : res = res & " - " & OPUS.General.Functions.GetRightText(LoadResString("strISO3950_40"))
+            ' The NA entry replaces the code prefix with its text alone. Unknown values give an
+            ' empty string.
+            Case ISO3950Site.NA : res = OPUS.General.Functions.GetRightText(LoadResString("strISO3950_None"))
+            Case Else : res = ""
+        End Select
+
+        Return res
+    End Function
+
+    Public Sub FillcboISO3950Sites(ByVal cboArea As System.Windows.Forms.ComboBox, Optional ByVal showEmpty As Boolean = False)
+        Dim idx As Integer
+
+        ' Clearing first lets the picker be refilled without duplicating its entries.
+        cboArea.Items.Clear()
+        If showEmpty Then
+            ' The empty choice comes first and carries -1 as item data, so callers can tell it
+            ' apart from the real areas.
+            idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.NA))
+            VB6.SetItemData(cboArea, idx, -1)
+        End If
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.FM))
+        VB6.SetItemData(cboArea, idx, 0)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.UA))
+        VB6.SetItemData(cboArea, idx, 1)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.LA))
+        VB6.SetItemData(cboArea, idx, 2)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.URS))
+        VB6.SetItemData(cboArea, idx, 3)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.UCS))
+        VB6.SetItemData(cboArea, idx, 4)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.ULS))
+        VB6.SetItemData(cboArea, idx, 5)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.LLS))
+        VB6.SetItemData(cboArea, idx, 6)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.LCS))
+        VB6.SetItemData(cboArea, idx, 7)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.LRS))
+        VB6.SetItemData(cboArea, idx, 8)
+
+        ' The item data follows the area codes: 0-8, then 10, 20, 30 and 40, with no 9.
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.UR))
+        VB6.SetItemData(cboArea, idx, 10)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.UL))
+        VB6.SetItemData(cboArea, idx, 20)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.LL))
+        VB6.SetItemData(cboArea, idx, 30)
+
+        idx = cboArea.Items.Add(GetISO3950SiteText(ISO3950Site.LR))
+        VB6.SetItemData(cboArea, idx, 40)
+
+        ' This selects the empty entry when showEmpty is set, and FM otherwise.
+        cboArea.SelectedIndex = 0
+    End Sub
 End Module

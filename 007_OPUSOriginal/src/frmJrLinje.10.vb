@@ -174,6 +174,122 @@ Partial Public Class frmJrLinje
 		End Try
 
 	End Function
+
+	Private Sub dgvTreatments_SelectionChanged(sender As Object, e As EventArgs)
+		
+		If IsLoadingNewTexts = True Or bLoaded = False Then
+			Exit Sub
+		End If
+
+		' The modifier flags sit above the low 16 bits of Keys. Shift gives 1, Control 2 and
+		' Shift+Control 3. Case 3 appends the text after a space, case 2 appends it on a new line,
+		' and anything else replaces the text through SettAvListe.
+		Dim Selector As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ 65536) ' Integer division, remove the 16 bits
+
+		' Punkttekst legges p†:
+		On Error GoTo _errHand
+
+		Select Case Selector
+			Case 3
+				Me.tTekst.Text = Me.tTekst.Text & " " & Me.dgvTreatments(2, dgvTreatments.CurrentRow.Index).Value.ToString
+			Case 2
+				Me.tTekst.Text = Me.tTekst.Text & ControlChars.CrLf & Me.dgvTreatments(2, dgvTreatments.CurrentRow.Index).Value.ToString
+			Case Else
+				SettAvListe()
+		End Select
+
+		' A single trailing space is kept so that further typing starts as a new word.
+		Me.tTekst.Text = Trim(Me.tTekst.Text) & " "
+		If BuildText = True Then
+			grdTTekst.Rows(0).Cells("Tekst").Value = Trim(Me.tTekst.Text) & " "
+			grdTTekst.Refresh()
+			grdTTekst.DisplayLayout.AutoFitStyle = AutoFitStyle.ResizeAllColumns
+		End If
+		Me.tTekst.SelectionStart = Len(Me.tTekst.Text) ' Set cursor to last in text
+		Me.tTekst.SelectionLength = 0
+		Me.tTekst.Focus()
+
+		cboDekning.Enabled = True
+		If UpgradeSupport.OpusLang = CShort(UsedLanguage.InsuranceNo) Then
+			_treatmentChosen = True
+			ApplyCoverageLock()
+		End If
+
+		' Only a plain selection with no modifier runs SetTVR2008. Shift alone still goes through
+		' SettAvListe but skips this.
+		If Selector = 0 AndAlso GrpCode <> 24600 Then
+			SetTVR2008()
+		End If
+
+		Exit Sub
+_errHand:
+		ErrMod.VisErr("frmJrLinje.SelectTreatement")
+		Err.Clear()
+
+	End Sub
+
+	Private Sub cboPricelist_SelectedIndexChanged(sender As Object, e As EventArgs)
+
+		If Not bFormLoaded Then
+			Return
+		End If
+
+		If _canChangePricelist = False Then
+
+			' Setting the index back raises this event again. Flipping the flag in each of the two
+			' calls makes the message show once per attempt.
+			cboPricelist.SelectedIndex = _loadedPricelistIndex
+			If _displayedWarningChangePricelist = False Then
+				UserMessage.ShowInformation(ProjectResources.NYJRREG_MissingAccessToChangePricelist)
+				_displayedWarningChangePricelist = True
+			Else
+				_displayedWarningChangePricelist = False
+			End If
+		Else
+			HandleListChoice()
+		End If
+
+	End Sub
+
+	Private Sub cboTreatmentlist_SelectedIndexChanged(sender As Object, e As EventArgs)
+
+		If Not bFormLoaded Then
+			Return
+		End If
+
+		HandleListChoice()
+
+	End Sub
+
+	Private Sub HandleListChoice()
+
+		HentData()
+
+	End Sub
+
+	Private Sub cboInsurancelist_SelectedIndexChanged(sender As Object, e As EventArgs)
+
+		If bFormLoaded = False Then
+			Exit Sub
+		End If
+
+		_referencePriceListLoaded = False
+
+		Dim selectedIndex As Integer = -1
+
+		If dgvTreatments.SelectedRows.Count > 0 Then
+			selectedIndex = dgvTreatments.SelectedRows(0).Index
+		End If
+
+		HentData()
+
+		' The row is selected by its old index after the reload, so it only lands on the same
+		' treatment if the reload keeps the row order.
+		If selectedIndex > -1 Then
+			dgvTreatments.Rows(selectedIndex).Selected = True
+		End If
+
+	End Sub
 #End Region
 
 #End Region
@@ -267,6 +383,39 @@ Partial Public Class frmJrLinje
 		Layout.Bands(0).Columns("Color").Style = ColumnStyle.DropDownList
 		Layout.Bands(0).Columns("Measurement").Style = ColumnStyle.DropDownList
 		Layout.Bands(0).Columns("Amount").Style = ColumnStyle.DropDownList
+
+	End Sub
+
+	Private Sub dgvTreatments_Click(sender As Object, e As EventArgs)
+
+		If UpgradeSupport.OpusLang = CShort(UsedLanguage.InsuranceNo) Then
+			cboDekning.Enabled = True
+			_treatmentChosen = True
+			ApplyCoverageLock()
+		End If
+
+	End Sub
+
+	Private Sub ApplyCoverageLock()
+
+		' No banner is shown until a treatment has been chosen.
+		If Not _treatmentChosen Then
+			Return
+		End If
+
+		Dim coverageLock As OPUS.BusinessLogic.Helpers.EeaCoverageLock = Nothing
+
+		' Index 0 of cboDekning never looks up a lock, so the banner is cleared.
+		If cboDekning.SelectedIndex > 0 Then
+			coverageLock = GetCoverageLock()
+		End If
+
+		If coverageLock Is Nothing Then
+			SetCoverageBanner("")
+		Else
+			Dim bannerText = OPUS.BusinessLogic.Helpers.EeaMessages.ForCoverageLock(coverageLock, "dd.MM.yyyy")
+			SetCoverageBanner(bannerText)
+		End If
 
 	End Sub
 

@@ -540,4 +540,50 @@ Partial Public Class frmJrLinje
 
 #End Region
 
+
+    Private Sub btnEeaFillInPersonalia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+
+            Dim patientId As Integer = DirectCast(OpusGlobal.Instance().ActiveCustomer, Actor).ActorID
+
+            OpusGlobal.Instance.OpenCustomerRegCardWindow(Me, patientId, ActorType.Patient, False)
+
+            ' The patient is read again through a new PatientHandler, after the registration card
+            ' window, so that edits made there are picked up.
+            With New PatientHandler(patientId).Data
+                _coverageLockIdStatus = EeaIdStatusRule.FromPatient(.BirthDate, .PersonalNo, CType(OpusGlobal.Instance.ActiveCustomerHandler.Data, OPUS.Data.Main.Patient).HasDNumber)
+            End With
+            ' Clear EeaDocuments
+            _coverageLockDocuments = Nothing
+
+            ' Resets the normal rules for the patient EEA coverage lock(possible)
+            ApplyCoverageLock()
+
+        Catch ex As Exception
+            VisErr(Me, ex, "frmJrLinje.btnEeaFillInPersonalia_Click")
+        End Try
+    End Sub
+
+    Private Function GetCoverageLock() As EeaCoverageLock
+        ' Both cached values are built only on first use. Setting one to Nothing forces a reload
+        ' on the next call.
+        If _coverageLockIdStatus Is Nothing Then
+            With OpusGlobal.Instance.ActiveCustomerHandler.Data
+                ' The personal number on the JOurnalEntry is the last known personal number
+                _coverageLockIdStatus = EeaIdStatusRule.FromPatient(.BirthDate, .PersonalNo, CType(OpusGlobal.Instance.ActiveCustomerHandler.Data, OPUS.Data.Main.Patient).HasDNumber)
+            End With
+        End If
+        If _coverageLockDocuments Is Nothing Then
+            ' Open EEA documents are fetched only while the lock rules are active for the
+            ' patient's ID status. Otherwise an empty list is used.
+            If EeaRules.IsCoverageLockActive(_coverageLockIdStatus.Value, Date.Today) Then
+                _coverageLockDocuments = New NoPatientEeaDocumentAccessor().GetOpenDocuments(DirectCast(OpusGlobal.Instance.ActiveCustomer, Actor).ActorID)
+            Else
+                _coverageLockDocuments = New List(Of EeaDocument)
+            End If
+        End If
+        ' The lock is evaluated against the treatment date, not today alone, so changing
+        ' dtpBehDato can change the result.
+        Return EeaRules.GetCoverageLock(_coverageLockIdStatus.Value, _coverageLockDocuments, dtpBehDato.Value.Date, Date.Today)
+    End Function
 End Class

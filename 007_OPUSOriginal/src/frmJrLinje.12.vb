@@ -74,6 +74,53 @@ Partial Public Class frmJrLinje
 
     End Sub
 
+    Private Sub _chk_0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        ' OM DETTA ÄR KONTROLL 
+        Try
+            If _rowSelected Then
+
+                If _chk_0.Checked Then
+
+                    ' Only group 512 runs the subscription validation. Other groups, and
+                    ' unchecking the box, do nothing here.
+                    Dim nGrpCode As Short = DataKonv.IkkeNullTall(_selectedRow("EventValue"))
+
+                    ' Är det Kontrollgrupp
+                    If nGrpCode = 512 Then
+                        ' ... kolla giltigheten
+                        If Svensk.SeValidateSubscription(iRisiko, Me) Then
+                            'OK
+                            opusDlg = OpusGlobal.Instance.OpenSeDentalCareContractWindow(sender)
+                            ' Cancelling the contract window unchecks the box. That raises this
+                            ' handler again, but with Checked False it does nothing.
+                            If Not opusDlg.dialogResult = DialogResult.OK Then
+                                _chk_0.Checked = False
+                            Else
+                                Dim lPatientID As Integer = OpusGlobal.Instance().ActiveCustomer.ActorID
+                                ' The subscription risk is taken as of today, not the treatment
+                                ' date.
+                                subscriptionRisk = Svensk.GetSubscriptionRisk(lPatientID, Today)
+
+                                kptaRisk = Svensk.CalculateRiskGroup(lPatientID)
+
+                            End If
+                        Else
+                            'Givit avslag
+                            _chk_0.Checked = False
+                        End If
+                    End If
+
+                End If
+            End If
+
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, ex.Message)
+        End Try
+
+
+    End Sub
+
     
     Private Sub cboAlternateTreatment_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAlternateTreatment.SelectedValueChanged
         If Not loadingSeTVR2008PriceList Then
@@ -124,6 +171,72 @@ Partial Public Class frmJrLinje
             SettFiPriser(dBel)
 
         End If
+
+    End Sub
+
+    Private Sub btnReportDeflection_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnReportDeflection.Click
+
+        Dim service As OPUS.DataAccess.Main.ExternalService.LANVIVIOExternalService
+        Dim patient As New DataAccess.Main.LANVIVIO.Patient
+        Dim customer As Customer
+        Dim deflectionData As New DataAccess.Main.LANVIVIO.DeflectionData
+        Try
+
+            Dim externalServicesView As DataSet = OpusGlobal.Instance().MainWebService.GetExternalServices(Main.ExternalServiceValidFor.Dental, -1)
+            service = CType(OPUS.DataAccess.Main.ExternalService.ExternalServiceImplemenatation.Instance(DataAccess.Main.ExternalService.ExternalServiceImplemenatation.ExternalServiceTypeID.PatientTransaksjonsJournal, Me.serviceurl), OPUS.DataAccess.Main.ExternalService.LANVIVIOExternalService)
+            customer = OpusGlobal.Instance().ActiveCustomer
+
+            ' Check that info is patient
+            If customer.ActorType = OPUS.Data.Main.ActorType.Patient Then
+                CreateExtServicePatientFromCustomer(customer, patient)
+                If Not cboTreatment.SelectedValue = Nothing Then
+                    deflectionData.DeflectionCategory = cboTreatment.SelectedValue.ToString
+                End If
+                If Not cboDiagnose.SelectedValue = Nothing Then
+                    deflectionData.DeflectionType = cboDiagnose.SelectedValue.ToString
+                End If
+
+                Dim selectedSessionID As String = service.GetSessionId(patient.RespEmployee, patient.RespBusiness, patient.CostCenter, externalServicesView, Me.testMode)
+                ' The browser window gets what SendDataForDeflection returns. Feedback is then
+                ' fetched with the same session.
+                OPUS.DataAccess.Main.ExternalService.ExternalServiceImplemenatation.CreateBrowserWindow(service.SendDataForDeflection(selectedSessionID, patient, deflectionData))
+
+                Dim responseMessage As DataAccess.Main.LANVIVIO.ResponseMessage = service.GetFeedback(selectedSessionID)
+
+
+                ' The service's text replaces whatever is in the journal text box.
+                tTekst.Text = responseMessage.TextForDentalRecord
+            End If
+
+        Catch ex As System.Exception
+            HandleError(ex)
+        End Try
+    End Sub
+
+    Private Sub CreateExtServicePatientFromCustomer(ByRef customer As Customer, ByRef patient As DataAccess.Main.LANVIVIO.Patient)
+
+        patient.Active = customer.Active
+        patient.Adress1 = customer.Address1
+        patient.Adress2 = customer.Address2
+        patient.City = customer.City
+
+        Dim dsPatients As DataSet = OpusGlobal.Instance().MainWebService.GetPatientsForExternalService
+        ' The first row for this patient is used. If the patient is not in the list, this throws,
+        ' and the caller's HandleError reports it.
+        patient.CostCenter = dsPatients.Tables("Patient").Select("PatientID = " & customer.ActorID.ToString)(0)("CostCenter").ToString
+
+        patient.FirstName = customer.FirstName
+        patient.LastName = customer.LastName
+        patient.PatientId = customer.ActorID
+        patient.PostalCode = customer.PostalCode
+        patient.RegDeceased = New Nullable(Of Date)(CDate(customer.RegDeceased))
+        patient.RegMoved = New Nullable(Of Date)(CDate(customer.RegMoved))
+        patient.RegQuitted = New Nullable(Of Date)(CDate(customer.RegQuitted))
+        patient.SSN = customer.DisplayedPersonalNo
+        patient.Sex = customer.Sex
+        patient.BirthDate = customer.BirthDate
+        patient.RespBusiness = OpusGlobal.Instance().ActiveBusiness.DisplayedName
+        patient.RespEmployee = OpusGlobal.Instance().ActiveEmployee.DisplayedName
 
     End Sub
 
@@ -267,6 +380,15 @@ Partial Public Class frmJrLinje
 
     End Sub
 
+    Private Sub SetPermissions()
+        PermissionProvider.SetEntity(cmdAddFile, Main.Entity.JournalEntry)
+        PermissionProvider.SetPermission(cmdAddFile, Main.Permission.FileCreate)
+        PermissionProvider.SetState(cmdAddFile, True)
+
+        PermissionProvider.ApplyPermissions()
+
+    End Sub
+
     
 
     Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -336,6 +458,29 @@ Partial Public Class frmJrLinje
 
     End Sub
 
+    Private Sub SetCountyLists()
+        ' This cast requires the active customer to be a Patient.
+        Dim c As OPUS.Data.Main.Patient = CType(OpusGlobal.Instance().ActiveCustomer, OPUS.Data.Main.Patient)
+
+        If c.ConnectedToCounty Then
+            Dim e As Employee = OpusGlobal.Instance().ActiveEmployee
+            Dim g As Guid
+            ' Employee types other than hygienist and dentist keep the current treatment list. The
+            ' county price list is set for every employee type.
+            If e.EmployeeType = Main.EmployeeType.Hygienist Then
+                g = c.CountySetting.CountyTreatmentListHygienist_GUID
+                SetTreatmentListToCounty(g)
+            ElseIf e.EmployeeType = Main.EmployeeType.Dentist Then
+                g = c.CountySetting.CountyTreatmentListDentist_GUID
+                SetTreatmentListToCounty(g)
+            End If
+
+            SetPriceListToCounty(c.CountySetting.CountyPriceList_GUID)
+
+        End If
+
+    End Sub
+
 
     Private Sub SetTreatmentListToCounty(ByVal guid As Guid)
         For Each item As Object In cboTreatmentlist.Items
@@ -371,5 +516,111 @@ Partial Public Class frmJrLinje
         CheckKombinasjon()
     End Sub
 
+    Private Sub dtpBehDato_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        CheckInsurance()
+        CheckKombinasjon()
+        ' The coverage lock is applied only when OpusLang is 0. Insurance and combination are
+        ' checked for every language.
+        If OpusLang = 0 Then
+            ApplyCoverageLock()
+        End If
+    End Sub
 
+
+
+
+    ''' <summary>
+    ''' Returns True only when the contract's CreationType is SimplifiedCreation, whether or not the
+    ''' diagnosis matched. The caller stops looking at contracts on True. A contract with no
+    ''' diagnosis rows changes nothing on the form.
+    ''' </summary>
+    Private Function CheckDentalCareContract(ByVal dr As DataRow, ByVal _drDiagnosisArray() As DataRow) As Boolean
+        Dim orgNumber As String = OpusGlobal.Instance().ActiveBusiness.OrgNo
+        ' Dashes and spaces are removed before comparing with the contract's number, so
+        ' "556677-8899" in the business setup matches "5566778899".
+        orgNumber = orgNumber.Replace("-", "")
+        orgNumber = orgNumber.Replace(" ", "")
+
+        If dr("OrganizationNumber") <> orgNumber.Trim Then
+            If _drDiagnosisArray.Length <> 0 Then
+                For Each subDr As DataRow In _drDiagnosisArray
+                    If subDr("diagnosisCode") = cboDiagnose.SelectedValue Then
+                        ' This warning is shown once per matching diagnosis row, so a code listed
+                        ' twice in one contract warns twice.
+                        UserMessage.ShowWarning("Denna diagnosen ingår i ett abonnemang hos en annan tandläkare." & vbNewLine & "Behandlingen sätts automatiskt till Patient 100%")
+                        optTVR2008Patient.Checked = True
+                    End If
+                Next
+            End If
+        Else
+            If _drDiagnosisArray.Length <> 0 Then
+                Dim foundDiagnosis = False
+                For Each subDr As DataRow In _drDiagnosisArray
+                    If subDr("diagnosisCode") = cboDiagnose.SelectedValue Then
+                        foundDiagnosis = True
+                    End If
+                Next
+                ' _diagnosisIsInContract is set only for a contract of the active business that
+                ' has diagnosis rows. Otherwise it keeps its previous value.
+                If foundDiagnosis Then
+                    optTVR2008Subscription.Checked = True
+                    _diagnosisIsInContract = True
+                Else
+                    optTVR2008Patient.Checked = True
+                    _diagnosisIsInContract = False
+                End If
+
+            End If
+        End If
+
+        If dr("CreationType") = Main.DentalCareContractCreationType.SimplifiedCreation Then
+            Return True
+        Else
+            Return False
+        End If
+    End Function
+
+    Private Sub cboDiagnose_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDiagnose.SelectedValueChanged
+
+        ' While the price list is loading, the reference prices are not reloaded. The contract
+        ' check below still runs.
+        If Not loadingSeTVR2008PriceList Then
+
+            Dim selectedtreatment_GUID As String = ""
+            If cboTreatment.SelectedValue IsNot Nothing Then selectedtreatment_GUID = cboTreatment.SelectedValue
+
+            LoadReferencepriseListTreatment(selectedtreatment_GUID)
+
+            If _rowSelected Then
+                LoadReferencepriseListAlternateTreatment(DataKonv.IkkeNull(_selectedRow("Insurance3_GUID")))
+            End If
+        End If
+
+        ' This runs only after the combo is bound. A value of 0 means no diagnosis is chosen.
+        If cboDiagnose.DisplayMember <> "" And cboDiagnose.ValueMember <> "" Then
+            If cboDiagnose.SelectedValue <> 0 Then
+
+                Dim ds As DataSet
+                ds = OpusGlobal.Instance().DentalWebService.GetSeDentalCareContractByActorID_V3(OpusGlobal.Instance().ActiveCustomer.ActorID)
+
+                ' Contracts are checked one by one until a check returns True, which happens only
+                ' for a contract of simplified creation type. Each contract checked before that
+                ' can still change the subscription or patient choice, so the last contract
+                ' checked decides it.
+                If ds.Tables("SeDentalcareContract").Rows.Count <> 0 Then
+                    Dim found As Boolean = False
+                    Dim dr As DataRow
+                    For Each dr In ds.Tables("SeDentalcareContract").Rows
+                        If found = False Then
+                            found = CheckDentalCareContract(dr, dr.GetChildRows("SeDentalcareContractDiagnosis"))
+                        End If
+                    Next
+                End If
+
+            End If
+            UpdateSio10T()
+        End If
+
+
+    End Sub
 End Class

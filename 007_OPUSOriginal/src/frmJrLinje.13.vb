@@ -281,6 +281,41 @@ Partial Public Class frmJrLinje
         End Try
     End Sub
 
+    Private Function CheckMotivation() As String
+        Dim motivationText As String
+        Dim interestingCode As String
+
+        'CheckMotivation
+        Dim p As OPUS.Data.Main.Patient = OpusGlobal.Instance().ActiveCustomer
+        If p.ConnectedToCounty Then
+            'Use invoice export type to see which field in Opus that will be exported to the county system.
+            'Then compare this specific code with the codes than assing motivation
+            Select Case p.CountySetting.InvoiceExportType
+                Case OPUS.Main.eInvoiceExportType.USE_CODE2
+                    interestingCode = txtPriceCode.Text
+                Case OPUS.Main.eInvoiceExportType.USE_CODE1
+                    interestingCode = txtInternalCode.Text
+                Case OPUS.Main.eInvoiceExportType.USE_CODE3
+                    interestingCode = txtIncuranceCode.Text
+            End Select
+
+            If Not String.IsNullOrWhiteSpace(p.CountySetting.MotivationCodes) AndAlso
+               Not String.IsNullOrWhiteSpace(interestingCode) AndAlso
+               p.CountySetting.MotivationCodes.Contains(interestingCode) Then
+                'We found a code which could or should be motivated. Ask for motivation form.
+                Dim motivationForm = New frmMotivation
+                motivationForm.ShowDialog()
+                If Not String.IsNullOrWhiteSpace(motivationForm.MotivationText) Then
+                    motivationText = motivationForm.MotivationText.Trim()
+                End If
+            End If
+        End If
+
+        ' Returns Nothing when no prompt was shown or the text was left blank.
+        Return motivationText
+
+    End Function
+
 #End Region
 
 
@@ -303,6 +338,31 @@ Partial Public Class frmJrLinje
             rsJournalMotivation.Close()
         End If
     End Sub
+
+    ''' <summary>
+    ''' With Version20 the result is a count: 0, 1 or 2. From Version22 each amount is a flag, so
+    ''' atb1 gives 1, atb2 gives 2 and both give 3. Any other version returns 0.
+    ''' </summary>
+    Private Function GetATBNumber(ByVal atb1Amount As Decimal, ByVal atb2Amount As Decimal) As Decimal
+        Dim globals As OpusGlobal = OpusGlobal.Instance()
+        Dim num As Decimal = 0
+        If globals.App.FKServiceVersion = OPUS.BusinessLogic.Enums.FKServiceVersion.Version20 Then
+            If atb1Amount > 0 Then
+                num += 1
+            End If
+            If atb2Amount > 0 Then
+                num += 1
+            End If
+        ElseIf globals.App.FKServiceVersion >= OPUS.BusinessLogic.Enums.FKServiceVersion.Version22 Then
+            If atb1Amount > 0 Then
+                num += 1
+            End If
+            If atb2Amount > 0 Then
+                num += 2
+            End If
+        End If
+        Return num
+    End Function
 
 
     Private Function GetAllToothNo() As List(Of Integer)

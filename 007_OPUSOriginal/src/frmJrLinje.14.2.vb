@@ -330,4 +330,141 @@ Partial Public Class frmJrLinje
     Private Sub VisIsTrRef(ByRef YesNo As Boolean)
 
     End Sub
+
+    ''' <summary>
+    ''' Sets Icelandic prices. dHon is the charged fee, and 0 clears the practitioner, refund and
+    ''' patient boxes.
+    ''' </summary>
+    Private Sub SettIsPriser(ByRef dHon As Double)
+
+        Dim bIsTrRefVisible As Boolean
+        Dim lTimePrice As Double
+        Dim lHonPrice1 As Double
+        Dim dHon1 As Double
+        Dim lRefRate As Integer
+        Dim lRef As Double
+        Dim lEgen As Double
+        bIsTrRefVisible = True
+
+        If txtIncuranceCode.Visible Then
+
+            cboDekningIs.SelectedIndex = 0
+
+            ' If the selected row has no InsuranceCode column, the labels are cleared and both
+            ' prices stay 0.
+            If _selectedRow.Table.Columns.Contains("InsuranceCode") Then
+
+
+                lblRefTakstVerdiIs.Text = IkkeNull(_selectedRow("InsuranceCode"))
+                lblRefTakstTekstIs.Text = IkkeNull(_selectedRow("InsuranceName"))
+                lTimePrice = IkkeNullTall(_selectedRow("insRateHour"))
+                lHonPrice1 = IkkeNullTall(_selectedRow("insRate1"))
+
+            Else
+                lblRefTakstVerdiIs.Text = ""
+                lblRefTakstTekstIs.Text = ""
+
+            End If
+
+
+            ' The specialist supplement adds 20 percent. Example: a time price of 10000 becomes
+            ' 12000. Math.Round rounds halves to even.
+            If chkTilleggSpesialistIs.Checked Then
+
+                lTimePrice = System.Math.Round(lTimePrice * 1.2)
+
+                ' A numeric lblPriceType1 replaces the computed fee price instead of multiplying
+                ' it.
+                If Double.TryParse(lblPriceType1.Text, dHon1) Then
+                    lHonPrice1 = System.Math.Round(dHon1)
+                Else
+                    lHonPrice1 = System.Math.Round(lHonPrice1 * 1.2)
+                End If
+
+            End If
+
+
+            If optPriceType0.Checked = True Then
+
+                If lTimePrice > 0 Then
+                    lblHonTekstIs.Text = "Timagjald"
+                    lHonPrice1 = lTimePrice
+                Else
+                    lblHonTekstIs.Text = "Verð"
+                End If
+            Else
+                lblHonTekstIs.Text = "Verð"
+                lTimePrice = 0
+            End If
+
+            m_lNoOffTimeTakst = lTimePrice
+
+            Select Case cboDekningIs.SelectedIndex
+
+                Case 0
+                    lRefRate = SetRefundRateIs(VB6.GetItemData(cboRefIs, cboRefIs.SelectedIndex))
+                    'Spec tilskudd refusion kun ved time honorar
+                    Select Case VB6.GetItemData(cboRefIs, cboRefIs.SelectedIndex)
+                        ' Patient classes 2 and 3 get 100 percent for these codes, overriding the
+                        ' rate from SetRefundRateIs.
+                        ' Classes 2 and 3 of the older numbering are BAUM and SAMB of PatientClassIs (the same stored values).
+                        Case OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs.BAUM, OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs.SAMB
+                            Select Case lblRefTakstVerdiIs.Text
+                                Case "1003", "1012", "004", "1006"
+                                    lRefRate = 100
+                            End Select
+                    End Select
+
+
+                Case 1
+                    lRefRate = SetRefundRateOrthoIs(VB6.GetItemData(cboRefIs, cboRefIs.SelectedIndex))
+
+            End Select
+
+            ' Shows the unit price and its refund before the charged fee is taken into account.
+            lblHonIs.Text = lHonPrice1
+            lblRefIs.Text = SettRefundIs(lHonPrice1, lHonPrice1, lRefRate)
+
+
+            If dHon <> 0 Then
+
+                If optPriceType0.Checked = True And lTimePrice > 0 Then
+
+                    If lstHon.SelectedIndex > -1 And IsNumeric(txtMin.Text) = True Then
+                        ' Prorated by minutes. Example: 45 minutes at 12000 per hour gives 45 / 60
+                        ' * 12000 = 9000. CShort throws on minutes above 32767.
+                        lHonPrice1 = System.Math.Round(CShort(txtMin.Text) / 60 * lHonPrice1)
+
+                    Else
+                        ' With no fee line selected or non-numeric minutes, the practitioner price
+                        ' is 0.
+                        lHonPrice1 = 0
+                    End If
+                End If
+
+                ' The refund uses the price before the cap below. Capping only changes the shown
+                ' practitioner price.
+                lRef = SettRefundIs(dHon, lHonPrice1, lRefRate)
+                If lHonPrice1 > dHon Then
+                    lHonPrice1 = dHon
+
+                End If
+
+                ' The patient share is the fee minus the refund. Example: 10000 - 6000 = 4000.
+                lEgen = dHon - lRef
+
+                ' Zero or negative amounts are shown as empty boxes.
+                txtDKdanmark.Text = IIf(lHonPrice1 > 0, lHonPrice1, "")
+                txtDKSFU.Text = IIf(lRef > 0, lRef, "")
+                txtPat.Text = IIf(lEgen > 0, lEgen, "")
+
+            Else
+                txtDKdanmark.Text = ""
+                txtDKSFU.Text = ""
+                txtPat.Text = ""
+            End If
+
+        End If
+
+    End Sub
 End Class

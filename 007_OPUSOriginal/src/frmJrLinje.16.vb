@@ -507,4 +507,169 @@ Partial Public Class frmJrLinje
 
 
 
+
+    Private Sub TandenSaveDentalCareContract(globalInstance As OpusGlobal, ds As DataSet)
+        ' Each service version calls the save method one number higher, so V1 uses _V2 and V7 uses
+        ' _V8. Any other version makes no call, and the IDs read back afterwards are then the -1
+        ' placeholders.
+        ' 022 holds v1 and V1, one name to VB: V1 under its other name.
+        If globalInstance.App.FKServiceVersion = FKServiceVersion.Version1 Then
+            globalInstance.DentalWebService.TandenSaveDentalCareContract_V2(ds)
+        ElseIf globalInstance.App.FKServiceVersion = FKServiceVersion.V2 Then
+            globalInstance.DentalWebService.TandenSaveDentalCareContract_V3(ds)
+        ElseIf globalInstance.App.FKServiceVersion = FKServiceVersion.V3 Then
+            globalInstance.DentalWebService.TandenSaveDentalCareContract_V4(ds)
+        ElseIf globalInstance.App.FKServiceVersion = FKServiceVersion.V4 Then
+            globalInstance.DentalWebService.TandenSaveDentalCareContract_V5(ds)
+        ElseIf globalInstance.App.FKServiceVersion = FKServiceVersion.V5 Then
+            globalInstance.DentalWebService.TandenSaveDentalCareContract_V6(ds)
+        ElseIf globalInstance.App.FKServiceVersion = FKServiceVersion.V6 Then
+            globalInstance.DentalWebService.TandenSaveDentalCareContract_V7(ds)
+        ElseIf globalInstance.App.FKServiceVersion = FKServiceVersion.V7 Then
+            globalInstance.DentalWebService.TandenSaveDentalCareContract_V8(ds)
+        End If
+    End Sub
+
+    Private Function CreateSeDentalCareContract(ByVal PID As Integer, ByVal price As Decimal, _
+                                                ByVal ATBAmount1 As Decimal, ByVal ATBAmount2 As Decimal, _
+                                                ByVal startDate As Date, ByVal endDate As Date, _
+                                                ByRef diagnosis As List(Of String), ByRef SeDentalCareContractMessageID As Integer, ByVal stbAmount As Decimal, ByVal stbCause As Integer) As Integer
+        Try
+            Dim SeTNR441 As Integer = 0
+            Dim SeTNR442 As Integer = 0
+            Dim statValue3 As Integer = 0
+            Dim SeTNR7542 As Integer = 0
+            Dim statValue5 As Integer = 0
+            Dim statValue6 As Integer = 0
+            Dim statValue7 As Integer = 0
+            Dim statValue8 As Integer = 0
+            Dim statValue9 As Integer = 0
+            Dim statValue10 As Integer = 0
+            Dim statValue11 As Integer = 0
+            Dim statValue12 As Integer = 0
+            Dim statValue13 As Integer = 0
+            Dim statValue14 As Integer = 0
+            Dim statValue15 As Integer = 0
+            Dim statValue16 As Integer = 0
+            Dim statValue17 As Integer = 0
+            Dim statValue18 As Integer = 0
+            Dim statValue19 As Integer = 0
+            Dim statValue20 As Integer = 0
+            Dim statValue21 As Integer = 0
+            Dim statValue22 As Integer = 0
+            Dim statValue23 As Short = 0
+            Dim statValue24 As Integer = 0
+            Dim statValue25 As Integer = 0
+
+
+            Dim globalInstance As OpusGlobal = OpusGlobal.Instance()
+            ' The returned DataSet must contain the contract, message and diagnosis tables. If one
+            ' is missing, a later NewRow fails and the catch returns 0.
+            Dim ds As DataSet = globalInstance.DentalWebService.GetSeDentalCareContractByID(-1)
+            ' Dashes and spaces are removed from both numbers before storing. For example, "12-34
+            ' 5" becomes "12345".
+            Dim clinicStr As String = globalInstance.ActiveBusiness.ClinicNo.Replace("-", "")
+            Dim orgStr As String = globalInstance.ActiveBusiness.OrgNo.Replace("-", "")
+            clinicStr = clinicStr.Replace(" ", "")
+            orgStr = orgStr.Replace(" ", "")
+            Dim ATBnumber As Decimal = GetATBNumber(ATBAmount1, ATBAmount2)
+            ' The demanded amount is the plain sum of the two ATB amounts. For example, 300 + 150
+            ' gives 450.
+            Dim ATBdemandAmount As Decimal = ATBAmount1 + ATBAmount2
+
+            Dim row As DataRow = ds.Tables("SeDentalCareContract").NewRow()
+            row("SeDentalCareContractID") = -1
+            row("PatientActor_ID") = PID
+            row("Active") = 1
+            row("OrganizationNumber") = orgStr
+            ' In Visual Basic a string compared with Nothing by = is also True for "", so a clinic
+            ' number that is empty after stripping stops here. The function returns 0 whether or
+            ' not the message is confirmed with OK.
+            If clinicStr = Nothing Then
+                If UserMessage.ShowInformation(Me, ProjectResources.strDentalContractErrorMessage) = Windows.Forms.DialogResult.OK Then
+                    Return 0
+                End If
+                ' Exit Function returns the default Integer 0, the same value as the OK path.
+                Exit Function
+            Else
+                row("ClinicID") = clinicStr
+            End If
+
+            ' The stored contract price is three times the given price. For example, a price of
+            ' 400 gives a ContractPrice of 1200.
+            row("ContractPrice") = price * 3
+            row("StartDate") = startDate
+            row("EndDate") = endDate
+            row("Business_ID") = globalInstance.ActiveBusiness.ActorID
+            row("CreationType") = 1
+            ds.Tables("SeDentalCareContract").Rows.Add(row)
+
+            ' From here on, row refers to the message row. The Active set further down belongs to
+            ' the message, not to the contract.
+            row = ds.Tables("SeDentalCareContractMessage").NewRow()
+            row("SeDentalCareContractMessageID") = -1
+            ' -1 is the key given to the contract row above, so this message belongs to that new
+            ' contract.
+            row("SeDentalCareContract_ID") = -1
+            row("CreatedDate") = Now
+            row("ReceivedStatus") = 0
+            row("ATBDemand") = ATBnumber
+            row("ATBDemandAmount") = ATBdemandAmount
+
+            ' STB values are stored only for a positive amount. A zero or negative amount stores
+            ' DBNull in both columns, whatever the cause.
+            If stbAmount > 0 Then
+                row("STBAmount") = stbAmount
+                row("STBCause") = stbCause
+            Else
+                row("STBAmount") = DBNull.Value
+                row("STBCause") = DBNull.Value
+            End If
+
+            If OpusGlobal.Instance().App.SeFKInterface2b Then
+                THStatBas.SjekkPasient(PID, Date.Now, Date.Now, OpusGlobal.Instance().ActiveCustomer.BirthDate, SeTNR441, SeTNR442, statValue3, SeTNR7542, statValue5, statValue6, statValue7, statValue8, statValue9, statValue10, statValue11, statValue12, statValue13, statValue14, statValue15, statValue16, statValue17, statValue18, statValue19, statValue20, statValue21, statValue22, statValue23, statValue24, statValue25, "", Nothing, False, 0, 0)
+                ' TeethCount is the sum of the first, second and fourth counts read after the
+                ' check. For example, 20 + 2 + 4 gives 26 teeth, of which 20 are untreated. When
+                ' the flag is off, both columns are left unset.
+                row("TeethCount") = SeTNR441 + SeTNR7542 + SeTNR442   'No of teeth 
+                row("UntreatedTeethCount") = SeTNR441 'No of teeth untreated
+            End If
+
+
+            row("RequestID") = Guid.NewGuid()
+            row("MainContractMessage") = 1
+            row("Active") = 1
+
+            ds.Tables("SeDentalCareContractMessage").Rows.Add(row)
+
+            Dim lastID As Integer = -1
+            For i As Integer = 0 To diagnosis.Count - 1
+                Dim diagnosisRow As DataRow = ds.Tables("SeDentalCareContractDiagnosis").NewRow()
+                ' Each new diagnosis row gets its own negative key, -1, -2, -3 and so on, so the
+                ' keys do not collide before saving. All of them point to contract -1. An empty
+                ' list adds no rows.
+                diagnosisRow("SeDentalCareContractDiagnosisID") = lastID
+                diagnosisRow("SeDentalCareContract_ID") = -1
+                diagnosisRow("DiagnosisCode") = diagnosis(i)
+                ds.Tables("SeDentalCareContractDiagnosis").Rows.Add(diagnosisRow)
+                lastID -= 1
+            Next
+
+            TandenSaveDentalCareContract(globalInstance, ds)
+            ' The IDs are read from the same DataSet after the save, so the caller gets whatever
+            ' the save leaves in the first row of each table. An empty message table yields 0.
+            If ds.Tables("SeDentalCareContractMessage").Rows.Count > 0 Then
+                SeDentalCareContractMessageID = ds.Tables("SeDentalCareContractMessage").Rows(0)("SeDentalCareContractMessageID")
+            Else
+                SeDentalCareContractMessageID = 0
+            End If
+            If ds.Tables("SeDentalCareContract").Rows.Count > 0 Then
+                Return ds.Tables("SeDentalCareContract").Rows(0)("SeDentalCareContractID")
+            End If
+            Return 0
+        Catch ex As Exception
+            VisErr(Me, ex, "frmJrLinje.SeDentalCareContract")
+            Return 0
+        End Try
+    End Function
 End Class

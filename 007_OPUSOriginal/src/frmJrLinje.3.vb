@@ -154,5 +154,126 @@ Partial Public Class frmJrLinje
 
     End Function
 
+    Private Sub HentData()
+        Try
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+            ' The Swedish TVR controls are set only for U and P groups with OpusLang 1.
+            If (GrpMain = "U" Or GrpMain = "P") And (OpusLang = 1) Then
+                SetSeTVRControls()
+            End If
+            Dim c As Short
+            Dim i As Short
+            Dim iAntFlater As Short
+            ' iAntFlater is reset for each tooth, so it ends up holding the count for the
+            ' highest-numbered tooth with a selection. For example, 2 surfaces on 16 and 3 on 36
+            ' give 3. The array must reach index 88 and arrFlater index 5.
+            For c = 11 To 88
+                If _arrSelectedToothSurfaceIndex(c) > 0 Then
+                    Dim arrFlater() As Boolean
+                    arrFlater = OPUS.UI.Components.JournalUtils.SurfaceToFlate(c, _arrSelectedToothSurfaceIndex(c))
+                    iAntFlater = 0
+                    For i = 1 To 5
+                        If arrFlater(i) Then iAntFlater = iAntFlater + 1
+                    Next i
+                End If
+            Next c
+
+            ' For P and U groups, the surface count is replaced by JOURNAL1.FArr of the tooth
+            ' number in the first two characters of cboTn. For example, "36 ..." gives FArr(36).
+            If (Journal.DefInstance.flashOn And JOURNAL1.DoLynet(GrpCode)) Or Me.Treatment <> Guid.Empty Then
+                If (GrpMain = "P" Or GrpMain = "U") Then
+                    If cboTn.Items.Count <> 0 Then
+                        If IsNumeric(Strings.Left(cboTn.Text, 2)) Then
+                            i = CInt(Strings.Left(cboTn.Text, 2))
+                            iAntFlater = JOURNAL1.FArr(i)
+                        End If
+                    End If
+                End If
+
+            End If
+            'Build searach criterias for the price list
+            Dim priceListSearchCriteria As OPUS.BusinessLogic.DA.SearchCriteria.PriceListSearchCriteria = New OPUS.BusinessLogic.DA.SearchCriteria.PriceListSearchCriteria()
+            Dim provider As OPUS.BusinessLogic.DA.ADO.PriceListAccessor = New OPUS.BusinessLogic.DA.ADO.PriceListAccessor()
+            Dim [global] As Global.OPUS.Global.OpusGlobal = Global.OPUS.Global.OpusGlobal.Instance
+
+            priceListSearchCriteria.JournalButtonCode = GrpCode
+            priceListSearchCriteria.DatabaseCountry = [global].App.Country
+            priceListSearchCriteria.SelectedSurfaceCount = iAntFlater
+            priceListSearchCriteria.InsuranceSystem = _insuranceSystem
+            priceListSearchCriteria.IsInternalApplication = objNet.Utg1 = 4
+            priceListSearchCriteria.TreatmentDate = dtpBehDato.Value
+
+
+            ' Codes 24000 to 29998, except 29391, also send the treatment or treatment list and
+            ' the insurance list. All other codes send only the treatment list and the price list.
+            If (GrpCode >= 24000) And (GrpCode < 29999) And GrpCode <> 29391 Then
+                'Check for treatment guid, connection to treament for reports
+                If Me.Treatment = Guid.Empty Then
+                    If cboTreatmentlist.SelectedItem IsNot Nothing Then
+                        Dim treatmentListGuid As Guid = cboTreatmentlist.SelectedItem.GUID
+                        If treatmentListGuid <> Guid.Empty Then
+                            priceListSearchCriteria.TreatementListId = treatmentListGuid
+                        End If
+                    End If
+                Else
+                    If Treatment <> Guid.Empty Then
+                        priceListSearchCriteria.TreatmentId = Treatment
+                    End If
+                End If
+                'Check for pricelist guid, the Guid should never be empty in this case because we need to know 
+                'if we are binding to the reference price list or not
+                If cboPricelist.SelectedValue <> Nothing Then
+                    Dim priceListGuid As Guid = cboPricelist.SelectedValue
+                    If priceListGuid <> Guid.Empty Then
+                        priceListSearchCriteria.PriceListId = priceListGuid
+                    End If
+                End If
+                'Selecte the current insurance list if it exist (only for some countries)
+                If cboInsurancelist.SelectedValue <> Nothing Then
+                    Dim insuranceListGuid As Guid = cboInsurancelist.SelectedValue
+                    If insuranceListGuid <> Guid.Empty Then
+                        priceListSearchCriteria.InsuranceListId = insuranceListGuid
+                    End If
+                Else
+                    ' With no insurance selection, Guid.Empty is sent explicitly.
+                    priceListSearchCriteria.InsuranceListId = Guid.Empty
+                End If
+                _priceListData = provider.GetPriceList(priceListSearchCriteria)
+            Else
+                If cboTreatmentlist.SelectedItem IsNot Nothing Then
+                    Dim treatmentListGuid As Guid = cboTreatmentlist.SelectedItem.GUID
+                    If treatmentListGuid <> Guid.Empty Then
+                        priceListSearchCriteria.TreatementListId = treatmentListGuid
+                    End If
+                End If
+                'Check for pricelist guid, the Guid should never be empty in this case because we need to know 
+                'if we are binding to the reference price list or not
+                If cboPricelist.SelectedValue <> Nothing Then
+                    Dim priceListGuid As Guid = cboPricelist.SelectedValue
+                    If priceListGuid <> Guid.Empty Then
+                        priceListSearchCriteria.PriceListId = priceListGuid
+                    End If
+                End If
+                _priceListData = provider.GetPriceList(priceListSearchCriteria)
+            End If
+
+            ' The flag is raised only while the grid is rebuilt and its column adjusted.
+            IsLoadingNewTexts = True
+            SetTreatmentsDataGridView()
+            ' This range ends at 29850, not at 29999 like the branch above, so codes 29851 to
+            ' 29998 take that branch but still hide column 1.
+            If GrpMain = "D" Or (Not (GrpCode >= 24000 And GrpCode <= 29850)) Then 'Hvis vi ikke gjør ubspesifiserte behandlinger
+                dgvTreatments.Columns(1).Visible = False
+            End If
+            IsLoadingNewTexts = False
+            ' The old fee value is cleared because it belongs to the previous price list data.
+            TakstVerdiL.Text = ""
+        Catch ex As System.Exception
+            ErrMod.VisErr(Me, ex, "frmJrLinje.HentData")
+        Finally
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        End Try
+    End Sub
+
 
 End Class

@@ -207,4 +207,409 @@ Partial Public Class frmJrLinje
         End If
     End Function
 
+
+    ''' <summary>
+    ''' Fills the form from the price-list row of the treatment selected in dgvTreatments.
+    ''' ClearFields runs first so nothing from an earlier choice is left behind. Nothing more is
+    ''' filled when no grid row is current or no price-list row matches, and any exception is
+    ''' reported through VisErr instead of being raised.
+    ''' </summary>
+    Private Sub SettAvListe()
+        Try
+            ClearFields()
+
+            If Not IsNothing(dgvTreatments.CurrentRow) Then
+                TakstVerdiL.Text = ""
+                Dim aRows() As System.Data.DataRow
+                ' Column 0 of dgvTreatments holds the treatment GUID, and only the first matching
+                ' price-list row is used.
+                aRows = _priceListData.Tables(0).Select("TreatmentGUID = '" & dgvTreatments(0, dgvTreatments.CurrentRow.Index).Value.ToString & "'")
+                ' Stays False when no price-list row has this GUID, and everything below is then
+                ' skipped.
+                _rowSelected = aRows.Length > 0
+
+                If _rowSelected Then
+                    _selectedRow = aRows(0)
+                    Dim iCol As Integer
+                    Dim sAmount As String
+                    Dim intMeasurement As Integer
+                    Dim eventval As Short
+                    Dim guidMaterial As System.Guid
+                    Dim guidBonding As System.Guid
+                    Dim guidEtch As System.Guid
+                    Dim guidLiner As System.Guid
+                    Dim guidCement As System.Guid
+                    Dim guidSystem As System.Guid
+                    Dim guidIrrigation As System.Guid
+                    Dim guidTopFilling As System.Guid
+                    If grdTTekst.Visible Then
+                        iCol = 0 'Farge kolonne
+                        sAmount = ""
+                        intMeasurement = 0
+                        ' A DBNull column leaves its variable at its default (Guid.Empty, 0 or
+                        ' ""), and the checks below treat that default as "not set" and leave the
+                        ' cell empty. A stored colour or measurement of 0 is therefore handled the
+                        ' same as null.
+                        If Not IsDBNull(_selectedRow("Material_GUID")) Then
+                            guidMaterial = _selectedRow("Material_GUID")
+                        End If
+                        If Not IsDBNull(_selectedRow("Bonding_GUID")) Then
+                            guidBonding = _selectedRow("Bonding_GUID")
+                        End If
+                        If Not IsDBNull(_selectedRow("Etch_GUID")) Then
+                            guidEtch = _selectedRow("Etch_GUID")
+                        End If
+                        If Not IsDBNull(_selectedRow("Liner_GUID")) Then
+                            guidLiner = _selectedRow("Liner_GUID")
+                        End If
+                        If Not IsDBNull(_selectedRow("Cement_GUID")) Then
+                            guidCement = _selectedRow("Cement_GUID")
+                        End If
+                        If Not IsDBNull(_selectedRow("System_GUID")) Then
+                            guidSystem = _selectedRow("System_GUID")
+                        End If
+                        If Not IsDBNull(_selectedRow("Irrigation_GUID")) Then
+                            guidIrrigation = _selectedRow("Irrigation_GUID")
+                        End If
+                        If Not IsDBNull(_selectedRow("TopFilling_GUID")) Then
+                            guidTopFilling = _selectedRow("TopFilling_GUID")
+                        End If
+                        If Not IsDBNull(_selectedRow("TreatmentColour_ID")) Then
+                            iCol = _selectedRow("TreatmentColour_ID")
+                        End If
+                        If Not IsDBNull(_selectedRow("Amount")) Then
+                            sAmount = _selectedRow("Amount")
+                        End If
+                        If Not IsDBNull(_selectedRow("Measurement_ID")) Then
+                            intMeasurement = _selectedRow("Measurement_ID")
+                        End If
+                        ' Clears every row without a prompt, so after AddNew the grid holds
+                        ' exactly one row and Rows(0) is that new row.
+                        Do While grdTTekst.Rows.Count > 0
+                            grdTTekst.Rows(0).Delete(False)
+                        Loop
+                        grdTTekst.Rows.Band.AddNew()
+                        ' Comparing a Guid with Nothing compares it with Guid.Empty.
+                        If guidMaterial <> Nothing Then
+                            grdTTekst.Rows(0).Cells("Material").Value = guidMaterial
+                        End If
+                        If guidBonding <> Nothing Then
+                            grdTTekst.Rows(0).Cells("Bonding").Value = guidBonding
+                        End If
+                        If guidEtch <> Nothing Then
+                            grdTTekst.Rows(0).Cells("Etch").Value = guidEtch
+                        End If
+                        If guidLiner <> Nothing Then
+                            grdTTekst.Rows(0).Cells("Liner").Value = guidLiner
+                        End If
+                        If guidCement <> Nothing Then
+                            grdTTekst.Rows(0).Cells("Cement").Value = guidCement
+                        End If
+                        If guidSystem <> Nothing Then
+                            grdTTekst.Rows(0).Cells("System").Value = guidSystem
+                        End If
+                        If guidIrrigation <> Nothing Then
+                            grdTTekst.Rows(0).Cells("Irrigation").Value = guidIrrigation
+                        End If
+                        If guidTopFilling <> Nothing Then
+                            grdTTekst.Rows(0).Cells("TopFilling").Value = guidTopFilling
+                        End If
+                        If iCol <> 0 Then
+                            grdTTekst.Rows(0).Cells("Color").Value = iCol
+                        End If
+                        If sAmount <> "" Then
+                            grdTTekst.Rows(0).Cells("Amount").Value = sAmount
+                        End If
+                        If intMeasurement <> 0 Then
+                            grdTTekst.Rows(0).Cells("Measurement").Value = intMeasurement
+                        End If
+                    End If
+
+                    ' EventValue is a bit-flag set, and a DBNull value gives "" here, which means
+                    ' no flags. The same bit drives different check boxes depending on GrpMain and
+                    ' GrpCode. For example, 34 (32 + 2) in group 24000 checks chk(1) and chk(2)
+                    ' and clears chk(0).
+                    If _selectedRow("EventValue").ToString = "" Then
+                        eventval = 0
+                    Else
+                        eventval = _selectedRow("EventValue")
+                    End If
+
+                    If GrpMain = "U" Then 'Utleveringer
+                        ' With Utg1 = 4 in group 25200 only bit 2 is applied. Other check boxes
+                        ' keep their current state.
+                        If objNet.Utg1 = 4 AndAlso GrpCode = 25200 Then
+                            If (eventval And 2) <> 0 Then
+                                chk(1).CheckState = 1
+                            Else
+                                chk(1).CheckState = 0
+                            End If
+                        End If
+                        If GrpCode = 24000 Then
+                            If (eventval And 1) <> 0 Then
+                                chk(0).CheckState = 1
+                            Else
+                                chk(0).CheckState = 0
+                            End If
+                            If (eventval And 2) <> 0 Then
+                                chk(1).CheckState = 1
+                            Else
+                                chk(1).CheckState = 0
+                            End If
+                            If (eventval And 32) <> 0 Then
+                                chk(2).CheckState = 1
+                            Else
+                                chk(2).CheckState = 0
+                            End If
+                            ' Bit 256 drives chk(3) only for Utg1 values 1, 2, 5 and 6. Otherwise
+                            ' chk(3) is left as it is.
+                            If objNet.Utg1 = 5 Or objNet.Utg1 = 6 Or objNet.Utg1 = 2 Or objNet.Utg1 = 1 Then
+                                If (eventval And 256) <> 0 Then
+                                    chk(3).CheckState = 1
+                                Else
+                                    chk(3).CheckState = 0
+                                End If
+                            End If
+                        ElseIf GrpCode = 25500 Or GrpCode = 29330 Then
+                            If (eventval And 4) <> 0 Then
+                                chk(2).CheckState = 1
+                            Else
+                                chk(2).CheckState = 0
+                            End If
+                            If (eventval And 8) <> 0 Then
+                                chk(1).CheckState = 1
+                            Else
+                                chk(1).CheckState = 0
+                            End If
+                            ' chk(0) is cleared first and then checked when either bit 16 or bit
+                            ' 32 is set, so 16, 32 and 48 all check it.
+                            chk(0).CheckState = 0
+                            If (eventval And 16) <> 0 Then
+                                chk(0).CheckState = 1
+                            End If
+                            If (eventval And 32) <> 0 Then
+                                chk(0).CheckState = 1
+                            End If
+                        ElseIf GrpCode = 25000 Or GrpCode = 27000 Then
+                            If (eventval And 2) <> 0 Then
+                                chk(1).CheckState = 1
+                            Else
+                                chk(1).CheckState = 0
+                            End If
+                            If GrpCode = 25000 Then
+                                ' With no tooth chosen, chk(2) is disabled and cleared even when
+                                ' bit 128 is set, and message 9478 is shown instead.
+                                If TnValgt = False Then
+                                    chk(2).Enabled = False
+                                    chk(2).CheckState = 0
+                                    If (eventval And 128) <> 0 Then
+                                        MessageBox.Show(LoadResString(9478), "", MessageBoxButtons.OK)
+                                    End If
+                                Else
+                                    chk(2).Enabled = True
+                                    If (eventval And 128) <> 0 Then
+                                        chk(2).CheckState = 1
+                                    Else
+                                        chk(2).CheckState = 0
+                                    End If
+                                End If
+                                If (eventval And 2048) <> 0 Then
+                                    chk(3).CheckState = 1
+                                Else
+                                    chk(3).CheckState = 0
+                                End If
+                            End If
+
+                        ElseIf GrpCode = 24300 Then
+                            ' The box gets the subscription text and is shown only when bit 512 is
+                            ' set.
+                            If ((eventval And 512) <> 0) Then
+                                _chk_0.Text = LoadResString("strCreateSubscription")
+                                _chk_0.Visible = True
+                            End If
+
+                        End If
+
+                        ' chkJournalFinished is made visible here only for group "U", and bit 1024
+                        ' sets its state.
+                        chkJournalFinished.Visible = True
+                        If (eventval And 1024) <> 0 Then
+                            chkJournalFinished.CheckState = System.Windows.Forms.CheckState.Checked
+                        Else
+                            chkJournalFinished.CheckState = System.Windows.Forms.CheckState.Unchecked
+                        End If
+
+                    ElseIf GrpMain = "P" Then
+                        If (GrpCode = 25000 Or GrpCode = 27000) Then
+                            If GrpCode = 25000 Then
+                                If TnValgt = False Then
+                                    chk(2).Enabled = False
+                                    chk(2).CheckState = 0
+                                    If (eventval And 128) <> 0 Then
+                                        MessageBox.Show(LoadResString(9478), "", MessageBoxButtons.OK)
+                                    End If
+                                Else
+                                    chk(2).Enabled = True
+                                    If (eventval And 128) <> 0 Then
+                                        chk(2).CheckState = 1
+                                    Else
+                                        chk(2).CheckState = 0
+                                    End If
+                                End If
+
+                            End If
+                        End If
+                        If objNet.Utg1 = 5 Or objNet.Utg1 = 6 Or objNet.Utg1 = 2 Or objNet.Utg1 = 1 Then
+                            If (eventval And 256) <> 0 Then
+                                chk(3).CheckState = 1
+                            Else
+                                chk(3).CheckState = 0
+                            End If
+                        End If
+
+                    ElseIf GrpMain = "D" Then
+                        ' Bit 64 drives chk(0) for every "D" group. Bit 128 drives chk(1) only for
+                        ' codes 11000 through 11006.
+                        If (eventval And 64) <> 0 Then
+                            chk(0).CheckState = 1
+                        Else
+                            chk(0).CheckState = 0
+                        End If
+                        If GrpCode = 11000 Then
+                            If (eventval And 128) <> 0 Then
+                                chk(1).CheckState = 1
+                            Else
+                                chk(1).CheckState = 0
+                            End If
+                        End If
+                        If GrpCode >= 11001 And GrpCode <= 11006 Then
+                            If (eventval And 128) <> 0 Then
+                                chk(1).CheckState = 1
+                            Else
+                                chk(1).CheckState = 0
+                            End If
+                        End If
+
+                    End If
+
+                    txtInternalCode.Text = DataKonv.IkkeNull(_selectedRow("InternalCode"))
+
+                    txtTerapi.Text = ""
+                    ' tTekst_Enter later snapshots this text into _tempText, and tTekst_KeyDown
+                    ' keeps that part from being deleted.
+                    tTekst.Text = _selectedRow("Text")
+                    If GrpMain = "D" Then
+                        ' An empty printout text becomes a single space rather than "".
+                        If DataKonv.IkkeNull(_selectedRow("PrintoutText")) = "" Then
+                            txtTerapi.Text = " "
+                        Else
+                            txtTerapi.Text = DataKonv.IkkeNull(_selectedRow("PrintoutText"))
+                        End If
+                    Else
+                        If DataKonv.IkkeNull(_selectedRow("PrintoutText")) = "" Then
+                            txtUtskTekst.Text = " "
+                        Else
+                            txtUtskTekst.Text = DataKonv.IkkeNull(_selectedRow("PrintoutText"))
+                        End If
+                    End If
+                    txtUtskTekst.Text = DataKonv.IkkeNull(_selectedRow("PrintoutText"))
+                    If GrpMain = "P" Or GrpMain = "U" Then 'Pasient/Utlevering
+                        ' Prices must be set before the language block below, because that block
+                        ' reads TakstVerdiL and tBel. For "D" the ICD-10 code goes into
+                        ' TakstVerdiL in place of a rate value.
+                        SettPriser()
+                    ElseIf GrpMain = "D" Then 'Diagnose
+                        If Not IsDBNull(_selectedRow("ICD10CODE")) Then
+                            TakstVerdiL.Text = _selectedRow("ICD10CODE")
+                        Else
+                            TakstVerdiL.Text = ""
+                        End If
+                    End If
+
+                    Select Case OpusLang
+                        Case SupportedLanguages.sv_SE, SupportedLanguages.en_GB
+                            ShowJaw()
+                        Case SupportedLanguages.da_DK
+                            ' For the subsidy types SG1SG2, Sg2, BUT and Omsorg, with option 1, 3
+                            ' or 4 chosen, the amount fields can be edited only when the rate
+                            ' number is a free-rate number. All other combinations leave them
+                            ' editable. Val("") gives 0 when TakstVerdiL is empty.
+                            Select Case _selectedRow("InsuranceType")
+                                Case modDansk.OpusDKSG.SG1SG2, modDansk.OpusDKSG.Sg2, modDansk.OpusDKSG.BUT, modDansk.OpusDKSG.Omsorg
+                                    ' Select Case True takes the first listed option that is
+                                    ' checked.
+                                    Select Case True
+                                        Case optDKSS(1).Checked, optDKSS(3).Checked, optDKSS(4).Checked
+                                            optPriceType2.Text = LoadResString(3237)
+                                            If DKIsFreeRateNo(Val(TakstVerdiL.Text)) Then
+                                                DKMakeVisible(True)
+                                                tBel.ReadOnly = False
+                                                txtPat.ReadOnly = False
+                                            Else
+                                                DKMakeVisible(False)
+                                                tBel.ReadOnly = True
+                                                txtPat.ReadOnly = True
+                                            End If
+                                        Case Else
+                                            DKMakeVisible(True)
+                                            optPriceType2.Text = LoadResString(3175)
+                                            tBel.ReadOnly = False
+                                            txtPat.ReadOnly = False
+                                    End Select
+                                Case Else
+                                    DKMakeVisible(True)
+                                    optPriceType2.Text = LoadResString(3175)
+                                    tBel.ReadOnly = False
+                                    txtPat.ReadOnly = False
+                            End Select
+                        Case SupportedLanguages.fi_FI
+                            Dim bXrayLabb As Boolean
+                            ' An X-ray or lab rate is handled without excess, and only then are
+                            ' the SF-number and examination-purpose groups shown.
+                            bXrayLabb = IsXrayLabb((TakstVerdiL.Text))
+                            If bXrayLabb Then
+                                jrHandleInsurance = HandleMeasure.ExaminationNoExcess
+                            Else
+                                jrHandleInsurance = HandleMeasure.Normal
+                            End If
+                            hasSv3Connection = False
+                            fraPrescrDate.Enabled = True
+                            grpSfNumber.Enabled = True
+                            grpSfNumber.Visible = bXrayLabb
+                            grpExaminationPurpose.Enabled = True
+                            grpExaminationPurpose.Visible = bXrayLabb
+                            If ShowSv3ConnectGroupBox() Then
+                                txtSv3Connection.Text = ""
+                                grpSv3Finland.Visible = True
+                            Else
+                                grpSv3Finland.Visible = False
+                            End If
+                            ShowExaminationIntervalFrame()
+                            ' A non-numeric, non-empty amount is reset to 0 and focused so the
+                            ' user sees the correction. An empty amount is priced as 0.
+                            If IsNumeric(tBel.Text) Then
+                                SettFiPriser(CDbl(tBel.Text))
+                            Else
+                                If tBel.Text <> "" Then
+                                    tBel.Text = 0
+                                    SettFiPriser(CDbl(tBel.Text))
+                                    tBel.Focus()
+                                    selText(tBel)
+                                Else
+                                    SettFiPriser(0)
+                                End If
+                            End If
+
+                    End Select
+
+                    ShowDebit()
+                    ShowSpecialist()
+
+                End If
+            End If
+
+        Catch ex As Exception
+            VisErr(Me, ex, "frmJrLinje.SettAvListe")
+        End Try
+    End Sub
 End Class

@@ -143,4 +143,55 @@ Partial Public Class frmJrLinje
         ActivateForm()
     End Sub
 
+
+    Private Sub cmdFinnRefTakst_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFinnRefTakst.Click
+        VelgNoTrRef(m_lNoRefType)
+    End Sub
+
+    Private Sub frmJrLinje_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        LoadForm()
+    End Sub
+
+    ' s8: the check boxes of the line (chk, a control array): a change of the first, the subscription box of control group
+    ' 512, runs its own handler (_chk_0_CheckedChanged, which nothing joined); the others are read when the line is saved.
+    Private Sub chk_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chk.CheckStateChanged
+        If eventSender Is _chk_0 Then _chk_0_CheckedChanged(eventSender, eventArgs)
+    End Sub
+
+    ' s8: the Finnish debit choice (FillcboFiDebitering: 0 the plain fee, 1 the specialist's or the hygienist's) is the fee
+    ' type SettFiPriser prices the Kela refund by (jrDentistFee, set nowhere else), priced again as SettPriser does; the
+    ' Swedish choice (FillcboSVDebitering) is read when the line is saved.
+    Private Sub cboDebitering_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboDebitering.SelectedIndexChanged
+        If OpusLang <> FI OrElse cboDebitering.SelectedIndex < 0 Then Exit Sub
+        jrDentistFee = CType(VB6.GetItemData(cboDebitering, cboDebitering.SelectedIndex), modFinsk.DentistFeeType)
+        If bFormLoaded Then SettFiPriser(IIf(IsNumeric(tBel.Text), BNum(tBel.Text), 0))
+    End Sub
+
+    ' s8: the Icelandic coverage (FillcboIsDekning: general care or orthodontics) tells which refund classes cboRefIs holds:
+    ' SettIsPriser reads the patient classes (SetRefundRateIs) under the first and the orthodontic refund classes
+    ' (SetRefundRateOrthoIs) under the second, from the same list.
+    Private Sub cboDekningIs_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboDekningIs.SelectedIndexChanged
+        If cboDekningIs.SelectedIndex = 1 Then
+            cboRefIs.Items.Clear()
+            For Each RefClass As OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs In [Enum].GetValues(GetType(OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs))
+                cboRefIs.Items.Add(New VB6.ListBoxItem(modIslandsk.OpusIsTRRefundOrthoText(RefClass), RefClass))
+            Next
+            cboRefIs.SelectedIndex = 0
+        ElseIf cboDekningIs.SelectedIndex = 0 Then
+            FillcboIsRef(cboRefIs)
+            SelectItemInCboRefIs(UpgradeSupport.objPas.SikringsType1)
+        End If
+    End Sub
+
+    ' s8: "the patient pays all" (Denmark): SaveData then stores no public share (distribution 0, no FKHon), so the shares
+    ' shown are cleared; unticked, the line is priced again from its price row (SettPriser).
+    Private Sub chkDKPat100_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkDKPat100.CheckStateChanged
+        If Not bFormLoaded Then Exit Sub
+        If chkDKPat100.CheckState = CheckState.Checked Then
+            txtDKSFU.Text = ""
+            txtDKdanmark.Text = ""
+        Else
+            SettPriser()
+        End If
+    End Sub
 End Class

@@ -4967,6 +4967,13 @@ namespace OPUS.Server.Facade
                 return dal.UpdateLastSubscriptionRisk(actorID, risk);
             }
 
+            public bool UpdatePatientSubscription(int actorID, int subscriptionID)
+            {
+                DataAccess.Main.PatientModifier dal = new DataAccess.Main.PatientModifier();
+                dal.LoginInfo = this.LoginInfo;
+                return dal.UpdatePatientSubscription(actorID, subscriptionID);
+            }
+
             public bool UpdateCustomerLocked(int actorID, bool locked)
             {
                 DataAccess.Main.CustomerModifier dal = new DataAccess.Main.CustomerModifier();

@@ -856,6 +856,15 @@ namespace OPUS.Rome.Service
             }
         }
 
+        public void UpdatePatientSubscription(int subscriptionID) 
+        {
+            OPUS.Data.Main.Patient p = Actor as OPUS.Data.Main.Patient; 
+            if (p != null) 
+            { 
+                ((PatientHandlerBase)ActorHandler).UpdatePatientSubscription(subscriptionID);
+            } 
+        }
+
         /// <summary>
         /// The handler takes the lower tray before the upper one. Swapping the fields here would
         /// store them crosswise.

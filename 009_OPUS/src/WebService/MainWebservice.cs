@@ -794,6 +794,13 @@ namespace OPUS.WebService
             return mainFacade.UpdateLastSubscriptionRisk(actorID, risk);
         }
 
+        public bool UpdatePatientSubscription(int actorID, int subscriptionID)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.UpdatePatientSubscription(actorID, subscriptionID);
+        }
+
         public bool UpdateCustomerLocked(int actorID, bool locked)
         {
             OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();

@@ -8,6 +8,8 @@ namespace OPUS.Main
     public enum DentalCareContractCreationType
     {
         MANUALLY = 1,
-        FK = 2
+        FK = 2,
+        // 007's frmJrLinje (s8): a contract made by the simplified creation ends the diagnosis check; new.
+        SimplifiedCreation = 3
     }
 }

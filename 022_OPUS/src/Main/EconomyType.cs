@@ -46,6 +46,8 @@ namespace OPUS.Main
         NoEconomy = None,
         Classic = 33,
         // 007's frmTannlanradex reads its risk codes from CodeX in this economy (with MajorApplicationType.BookingSoftware); new.
-        CapitationWithManualFee = 34
+        CapitationWithManualFee = 34,
+        // 007's frmJrLinje (s8) shows the deflection report button in this economy (the external Solvono one); new.
+        ExtSolvono = 35
     }
 }

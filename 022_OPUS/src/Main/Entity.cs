@@ -796,6 +796,11 @@ namespace OPUS.Main
         GeneralControl = None,
         // 007's frmIsTrygdSoknad designer (s7-v) ties its buttons to TrygdeSoknad (the insurance application); no seed or
         // upgrade step registers it: new (a number well clear of the last one).
-        TrygdeSoknad = 1481
+        TrygdeSoknad = 1481,
+        // 007's frmJrLinje (s8) asks the price, price list and discount rights of the treatment line under these names:
+        // the journal's price and price list entities and the manual discount.
+        FTreatment_EditPrice = Journal_Price,
+        fTreatment_EditPrisliste = Journal_PriceList,
+        fTreatment_EditDiscount = Economy_ManualDiscount
     }
 }

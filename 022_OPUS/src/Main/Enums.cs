@@ -55,6 +55,10 @@ namespace OPUS.Main
         dentaltreatments = 7,
         // 032's frmFMNotifications reads the services set up for the whole database (business -1) under this name.
         Permanent = Database,
+        // 007's frmJrLinje (s8) reads the deflection report service under these scopes (the journal entry's, the dental
+        // one's); the first commit gives them no number: new, the next unused numbers.
+        JournalEntry = 8,
+        Dental = 9,
     }
 
     /// <summary>
@@ -124,7 +128,10 @@ namespace OPUS.Main
         // The editions in which 055's SchedulerUI.NewPreblock divides a type-7 preblock into standard-length parts; the first
         // commit gives them no value: new bits, no country maps to them.
         Scandinavia = 0x2000000,
-        Customized = 0x4000000
+        Customized = 0x4000000,
+        // 007's frmJrLinje (s8) checks the light edition before it asks for the treatment list; no value in the first
+        // commit: a new bit, no country maps to it.
+        Light = 0x8000000
     }
 
     /// <summary>
@@ -261,7 +268,13 @@ namespace OPUS.Main
         // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no value in the first commit: new.
         Opus_N = 14,
         // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no value in the first commit: new.
-        BookingSoftware = 15
+        BookingSoftware = 15,
+        // 007's frmJrLinje (s8) tells these apart: the public dental service is the public-sector install (ODP) under
+        // another name; the care install (SkapaAb keeps its risk in Risk) and Vokenbarnehage (its price levels follow the
+        // code's letter) have no value in the first commit: new, the next unused numbers.
+        PublicDentalService = PublicSector,
+        Care = 16,
+        Vokenbarnehage = 17
     }
 
     [Serializable]
@@ -519,6 +532,11 @@ namespace OPUS.Main
         UpdateSubordinate = Own,
         // 032's PatientUIBase (changing an SSN) and 055's SchedulerUI ask Change: the right to modify.
         Change = Modify,
+        // 007's frmJrLinje (s8) asks FileCreate to attach a file to the journal entry (the right to create), and
+        // Changeproperty/CanChangePrice (frmEndreJrBel) to change the price, price list and discount (the right to modify).
+        FileCreate = Create,
+        Changeproperty = Modify,
+        CanChangePrice = Modify,
         // 007's clsAccounts/clsAccountItem ask licence-type entities for these rights the way UpgradeSupport asks its
         // licence entities for SKRIVE (every bit of the short is taken): the write right under other names.
         Kassajournal = WRITE,

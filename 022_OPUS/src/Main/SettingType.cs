@@ -72,6 +72,10 @@ namespace OPUS.Main
         RdbString = FieldDisplayControl,
         // 055's SchedulerUI.NewPreblock reads the standard preblock length settings (3000/44, 45) at the employee's scope:
         // 070 seeds them with setting type 11.
-        UserSetting = Employee
+        UserSetting = Employee,
+        // 007's frmJrLinje (s8) reads settings 215 (the material order) and 216 (the material columns) under these names;
+        // 070's OpusDBPredef seeds both with setting type 13, the business.
+        System = Business,
+        GeneralTreatmentSettingsOfTypeString = Business
     }
 }

@@ -520,7 +520,19 @@ namespace OPUS.Main
         ShowDocLineSepWin = 902,
         // new (s7-v): 007's frmKelaRpt keeps its 'print the report' check box in this record setting; the first commit
         // gives it no value: an unused number.
-        kelaPrintReport = 903
+        kelaPrintReport = 903,
+        // 007's frmJrLinje (s8) shows the time tariff when setting 5000/16 is set: its competing copy reads that code by
+        // number (CType(16, RecordSettings)) in the same place.
+        TTE_TimeTakstEnabledSierra = ICD10Diag,
+        // new (s8): frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set, and
+        // modIslandsk.SetRefundRateOrthoIs reads the Icelandic orthodontic refund rate (percent) of each refund class from
+        // settings 9000/48-51; the first commit gives them no code: the next unused codes of group 9000 (OtherSettings
+        // ends at 46).
+        JRE_UseRsHighRefPriceEnabled = 47,
+        IsOrthoRefundRateORTO11 = 48,
+        IsOrthoRefundRateORTO101 = 49,
+        IsOrthoRefundRateORTO102 = 50,
+        IsOrthoRefundRateORTO103 = 51
     }
 
     /// <summary>

@@ -522,6 +522,15 @@ namespace OPUS.DataAccess.Main
         }
 
         /// <summary>
+        /// The patient's subscription (SubscriptionID, the Patient view's column Patient.SubscriptionID reads), written
+        /// as LastSubscriptionRisk beside it.
+        /// </summary>
+        public bool UpdatePatientSubscription(int actorID, int subscriptionID)
+        {
+            return UpdatePatientValue("Patient", "SubscriptionID", actorID, subscriptionID);
+        }
+
+        /// <summary>
         /// Deletes the patient by ID through the DeletePatient procedure, with the row version
         /// the patient has now. False when there is no such patient or nothing was deleted.
         /// </summary>

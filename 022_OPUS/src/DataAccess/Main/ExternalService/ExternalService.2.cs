@@ -50,7 +50,11 @@ namespace OPUS.DataAccess.Main.ExternalService
             Hpr,
             // new: 032's frmFMNotifications reads the administration inbox of the e-prescription module (FM) under
             // this service; no member here stands for it.
-            ScriptCentral
+            ScriptCentral,
+            // 007's frmJrLinje (s8): the deflection report of the journal entry (new), and the patient transaction journal
+            // it sends the deflection to, cast to the LANVIVIO service: that service under another name.
+            SolvonoReportDeflection,
+            PatientTransaksjonsJournal = LANVIVIO
         }
 
         public enum ButtonName
@@ -58,7 +62,9 @@ namespace OPUS.DataAccess.Main.ExternalService
             ButtonDeflectionReport,
             ButtonRiskReport,
             ButtonPatientReport,
-            ButtonQuavoRo
+            ButtonQuavoRo,
+            // 007's frmJrLinje (s8) names the deflection report button's text so; new (GetButtonText keys on the name).
+            ReportDeflectionButtonText
         }
 
         private ExternalServiceTypeID type;

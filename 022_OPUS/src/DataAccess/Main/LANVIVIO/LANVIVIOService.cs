@@ -48,6 +48,21 @@ namespace OPUS.DataAccess.Main.LANVIVIO
 
     public class Patient
     {
+        // The patient data 007's frmJrLinje sends with a deflection report (s8).
+        public bool Active { get; set; }
+        public string Adress1 { get; set; }
+        public string Adress2 { get; set; }
+        public string City { get; set; }
+        public string CostCenter { get; set; }
+        public string FirstName { get; set; }
+        public string LastName { get; set; }
+        public int PatientId { get; set; }
+        public string PostalCode { get; set; }
+        public string SSN { get; set; }
+        public byte Sex { get; set; }
+        public DateTime BirthDate { get; set; }
+        public string RespBusiness { get; set; }
+        public string RespEmployee { get; set; }
         public DateTime? RegDeceased { get; set; }
         public DateTime? RegMoved { get; set; }
         public DateTime? RegQuitted { get; set; }
@@ -55,6 +70,8 @@ namespace OPUS.DataAccess.Main.LANVIVIO
 
     public class DeflectionData
     {
+        public string DeflectionCategory { get; set; }
+        public string DeflectionType { get; set; }
     }
 
     public class RiscData
@@ -72,5 +89,7 @@ namespace OPUS.DataAccess.Main.LANVIVIO
 
     public class ResponseMessage
     {
+        // The text the service answers for the dental record (frmJrLinje puts it in the journal text).
+        public string TextForDentalRecord { get; set; }
     }
 }

@@ -1,0 +1,211 @@
+Option Strict Off
+Option Explicit On
+Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
+' Written from their callers in frmJrLinje's pieces (s8): members LoadForm, OKPB_Click, Lagre and SaveData call and no
+' file holds.
+Partial Public Class frmJrLinje
+
+    ' OKPB_Click saves the line through this and then closes the form unless the save left DoUnload False; nothing else
+    ' sets DoUnload, and Lagre (and SaveData) clear it when the save fails or is cancelled.
+    Private Sub OKLagre()
+        DoUnload = True
+        Lagre()
+    End Sub
+
+    ' The treatment date and time pickers of a U/P line (LoadForm), as frmNoEndreRefusjon (a copy of this editor) shows
+    ' them: the date within the tariff year of the line's insurance system, the time list of that day.
+    Private Sub VisRegBehTid()
+        dtpBehDato.MinDate = New Date(1994, 1, 1)
+        dtpBehDato.MaxDate = New Date(2050, 12, 31, 23, 59, 59)
+        dtpBehDato.Value = Today
+        Dim dtAktTidspunkt As Date = Now
+        Dim iAktAr As Integer = Norsk.GetNOInsuranceListYear(InsuranceSystem)
+        dtpBehDato.Value = New Date(iAktAr, 1, 1)
+        dtpBehDato.MinDate = New Date(iAktAr, 1, 1)
+        dtpBehDato.MaxDate = New Date(iAktAr, 12, 31, 23, 59, 59)
+        If dtpBehDato.MaxDate.Year < Today.Year Then
+            dtpBehDato.Value = New Date(iAktAr, 12, 31)
+            dtAktTidspunkt = New Date(iAktAr, 12, 31, 23, 59, 59)
+        ElseIf dtpBehDato.MaxDate.Year = Today.Year Then
+            dtpBehDato.Value = Today
+            dtpBehDato.MaxDate = Today
+            dtAktTidspunkt = Now
+        End If
+        If IsDate(MainOpus.objJr.rs.Fields("BehDato").Value) Then
+            If CDate(MainOpus.objJr.rs.Fields("BehDato").Value).Year = dtpBehDato.MaxDate.Year Then
+                dtpBehDato.Value = CDate(CDate(MainOpus.objJr.rs.Fields("BehDato").Value).ToShortDateString)
+                dtAktTidspunkt = CDate(MainOpus.objJr.rs.Fields("BehDato").Value)
+            End If
+        End If
+        dtpBehDato.Visible = True
+        cboBehTime.Visible = True
+        cmdFinnBehTid.Visible = True
+        Call FillcboTime(cboBehTime, 5, dtAktTidspunkt)
+    End Sub
+
+    ' LoadForm selects the patient's Icelandic patient class (SikringsType1) among the classes FillcboIsRef put in cboRefIs.
+    Private Sub SelectItemInCboRefIs(ByVal RefClass As Integer)
+        For n As Integer = 0 To cboRefIs.Items.Count - 1
+            If VB6.GetItemData(cboRefIs, n) = RefClass Then
+                cboRefIs.SelectedIndex = n
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    ' SaveData (Norway): the public refund of the line, as frmNoEndreRefusjon.LagreNorsk08 writes it from the same controls
+    ' (coverage, tariff number, price level, minutes, refund group, free-card/direct debit, surcharge); the amounts follow
+    ' the amount-only-once rule of the other languages' branches (tooth item i).
+    Private Sub LagreNorsk(ByVal i As Short)
+        Dim rs As ADODB.Recordset = MainOpus.objJr.rs
+        If cboDekning.SelectedIndex > 0 Then
+            rs.Fields("InsuranceSystem").Value = InsuranceSystem
+            If lblRefTakstVerdi.Text <> "" Then
+                rs.Fields("TakstIDRef").Value = lblRefTakstVerdi.Text
+            Else
+                UserMessage.ShowWarning(Me, "Off. takstnummer må angis")
+                Exit Sub
+            End If
+            Select Case True
+                Case optPriceType1.Checked
+                    rs.Fields("Takst").Value = "H"
+                Case optPriceType2.Checked
+                    rs.Fields("Takst").Value = "M"
+                Case optPriceType3.Checked
+                    rs.Fields("Takst").Value = "L"
+                Case optPriceType4.Checked
+                    rs.Fields("Takst").Value = "E"
+                Case optPriceType0.Checked
+                    rs.Fields("Takst").Value = "T"
+            End Select
+            If optPriceType0.Checked Then
+                If txtMin.Text <> "" Then rs.Fields("TidsDebTid").Value = CShort(txtMin.Text)
+            Else
+                rs.Fields("TidsDebTid").Value = DBNull.Value
+            End If
+            If cboAntall.Text <> "" And IsNumeric(cboAntall.Text) Then rs.Fields("CodeX").Value = cboAntall.Text
+            rs.Fields("Fordeling").Value = VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
+            Select Case VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
+                Case 7
+                    rs.Fields("Refusjon").Value = VB6.GetItemData(cboRefOrto, cboRefOrto.SelectedIndex)
+                Case Else
+                    rs.Fields("Refusjon").Value = VB6.GetItemData(cboRef, cboRef.SelectedIndex)
+            End Select
+            If chkFrikort.CheckState = CheckState.Checked Then
+                rs.Fields("Debitering").Value = "F"
+            ElseIf chkDirekte.CheckState = CheckState.Checked Then
+                rs.Fields("Debitering").Value = "D"
+            Else
+                rs.Fields("Debitering").Value = DBNull.Value
+            End If
+            rs.Fields("ForhojdErs").Value = (chkNoArbTid.CheckState = CheckState.Checked)
+            Dim iTTillegg As Integer = 0
+            If optPriceType0.Checked Then
+                If m_lNoOffTimeTakst > 0 Then rs.Fields("FkHonTime").Value = m_lNoOffTimeTakst
+                If cboTimeTillegg.SelectedIndex > 0 Then
+                    iTTillegg = cboTimeTillegg.SelectedIndex
+                    If chkTilleggSpesialist.CheckState = CheckState.Checked Then iTTillegg = iTTillegg + 2
+                ElseIf chkTilleggSpesialist.CheckState = CheckState.Checked Then
+                    iTTillegg = 5
+                End If
+            End If
+            rs.Fields("AdditionalCharge").Value = CStr(iTTillegg)
+            If chkAmountOnlyOnce.CheckState = CheckState.Checked And i = 0 Or chkAmountOnlyOnce.CheckState = CheckState.Unchecked Then
+                rs.Fields("FKHon").Value = DBNull.Value
+                rs.Fields("FKHon1").Value = DBNull.Value
+                If IsNumeric(txtDKSFU.Text) Then
+                    rs.Fields(IIf(chkDirekte.CheckState = CheckState.Checked, "FKHon", "FKHon1")).Value = Val(txtDKSFU.Text)
+                End If
+                rs.Fields("FKHon2").Value = IIf(IsNumeric(txtDKdanmark.Text), Val(txtDKdanmark.Text), DBNull.Value)
+            End If
+        Else
+            For Each f As String In New String() {"Fordeling", "TakstIDRef", "Refusjon", "AdditionalCharge", "FKHon", "FKHon1", "FKHon2", "FkHonTime"}
+                rs.Fields(f).Value = DBNull.Value
+            Next
+            rs.Fields("ForhojdErs").Value = False
+        End If
+    End Sub
+
+    ' SaveData (Finland): the Kela refund SettFiPriser put in txtDKSFU goes to FKHon (amount-only-once rule), with the
+    ' line's Kela insurance code (TakstIDRef), the chosen Kela insurance type (Fordeling, the optFiKela choice SettFiPriser
+    ' reads) and the opening-hours charge (AdditionalCharge, JOURNAL1.AdditionalCharge) when its frame is shown.
+    Private Sub LagreFinsk(ByVal i As Short)
+        Dim rs As ADODB.Recordset = MainOpus.objJr.rs
+        If txtIncuranceCode.Text <> "" Then rs.Fields("TakstIDRef").Value = txtIncuranceCode.Text
+        For n As Short = 0 To 3
+            If optFiKela(n).Checked Then rs.Fields("Fordeling").Value = CStr(n)
+        Next
+        If fraOpeningHours.Visible AndAlso cboOpeningHours.SelectedIndex <> -1 Then
+            rs.Fields("AdditionalCharge").Value = CStr(VB6.GetItemData(cboOpeningHours, cboOpeningHours.SelectedIndex))
+        End If
+        If chkAmountOnlyOnce.CheckState = CheckState.Checked And i = 0 Or chkAmountOnlyOnce.CheckState = CheckState.Unchecked Then
+            rs.Fields("FKHon").Value = IIf(IsNumeric(txtDKSFU.Text), Val(txtDKSFU.Text), DBNull.Value)
+        End If
+    End Sub
+
+    ' SaveData (Iceland): the Sjukra refund SettIsPriser worked out, written as IcelandChangeReimbursementForm writes a
+    ' row's refund: FkHon and FkHon1 the refund, FkHon2 the reference amount, Refusjon the patient class; Fordeling the
+    ' coverage (0 general, 1 orthodontic: JOURNAL1.ShowFordelningText reads them so), TakstIDRef the Sjukra code, direct
+    ' debit "D". The amounts follow the amount-only-once rule.
+    Private Sub LagreIslandsk(ByVal i As Short)
+        Dim rs As ADODB.Recordset = MainOpus.objJr.rs
+        rs.Fields("Fordeling").Value = CStr(cboDekningIs.SelectedIndex)
+        If cboRefIs.SelectedIndex <> -1 Then rs.Fields("Refusjon").Value = VB6.GetItemData(cboRefIs, cboRefIs.SelectedIndex)
+        If lblRefTakstVerdiIs.Text <> "" Then rs.Fields("TakstIDRef").Value = lblRefTakstVerdiIs.Text
+        rs.Fields("Debitering").Value = IIf(chkDirekteIs.CheckState = CheckState.Checked, "D", DBNull.Value)
+        If chkAmountOnlyOnce.CheckState = CheckState.Checked And i = 0 Or chkAmountOnlyOnce.CheckState = CheckState.Unchecked Then
+            rs.Fields("FKHon").Value = IIf(IsNumeric(txtDKSFU.Text), Val(txtDKSFU.Text), DBNull.Value)
+            rs.Fields("FKHon1").Value = rs.Fields("FKHon").Value
+            rs.Fields("FKHon2").Value = IIf(IsNumeric(txtDKdanmark.Text), Val(txtDKdanmark.Text), DBNull.Value)
+        End If
+    End Sub
+
+    ' SettAvListe (Denmark): the amount fields of a subsidised line are open only for a free-rate number, a rate the chosen
+    ' price row gives no fixed public amount for (none of the RateDK1/2/5 columns SettDkPriser prices from).
+    Private Function DKIsFreeRateNo(ByVal RateNo As Double) As Boolean
+        If RateNo = 0 OrElse Not _rowSelected Then Return False
+        For Each c As String In New String() {"RateDK1", "RateDK2", "RateDK5"}
+            If _selectedRow.Table.Columns.Contains(c) AndAlso Not IsDBNull(_selectedRow(c)) Then Return False
+        Next
+        Return True
+    End Function
+
+    ' SaveData (Finland): the SF number shown in txtSFNo (CustomerController.GetAlternativeId pads it to six digits) goes
+    ' back to the journal's AlternativeId, an int column; text that is no number stores nothing.
+    Private Function ParseAlternativeId(ByVal text As String) As Object
+        Dim id As Integer
+        If Integer.TryParse(Trim(text), id) Then Return id
+        Return DBNull.Value
+    End Function
+
+    ' cmdFinnRefTakst: the public tariff numbers of the line's insurance list for its coverage, in a plain list; the
+    ' chosen number becomes the line's tariff number, priced again as the refund handlers price a changed number.
+    Private Sub VelgNoTrRef(ByVal refType As Integer)
+        If cboInsurancelist.SelectedValue Is Nothing Then Exit Sub
+        Dim parameters As New List(Of System.Data.SqlClient.SqlParameter)
+        parameters.Add(New System.Data.SqlClient.SqlParameter("@PriceList", cboInsurancelist.SelectedValue.ToString))
+        parameters.Add(New System.Data.SqlClient.SqlParameter("@Type", refType))
+        Dim ds As DataSet = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT InsuranceCode, InsuranceName FROM NoInsuranceRates WHERE PriceListGUID = @PriceList AND InsuranceType = @Type ORDER BY SortIndex", Nothing, parameters)
+        Using f As New Form(), lst As New ListBox()
+            f.Text = lblTakstNr.Text
+            f.StartPosition = FormStartPosition.CenterParent
+            lst.Dock = DockStyle.Fill
+            For Each r As DataRow In ds.Tables(0).Rows
+                lst.Items.Add(New VB6.ListBoxItem(CStr(r("InsuranceCode")) & " " & DataKonv.IkkeNull(r("InsuranceName")), 0))
+            Next
+            AddHandler lst.DoubleClick, Sub() f.DialogResult = DialogResult.OK
+            f.Controls.Add(lst)
+            If f.ShowDialog(Me) <> DialogResult.OK OrElse lst.SelectedIndex = -1 Then Exit Sub
+            lblRefTakstVerdi.Text = CStr(ds.Tables(0).Rows(lst.SelectedIndex)("InsuranceCode"))
+        End Using
+        HentNoTrRef(lblRefTakstVerdi.Text)
+        PrisNoIgjen()
+    End Sub
+
+End Class
+
+' pbTimetakster_Click opens the diagnosis chooser as the diagnosis form, the type the other callers open it with (0,
+' cmdSaveClose shown).
+Friend Enum FormType
+    Diagnosis = 0
+End Enum
