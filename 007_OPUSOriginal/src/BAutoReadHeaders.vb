@@ -167,4 +167,10 @@ ERROR_Renamed:
 		
 	End Function
 	
+	' VB6's enumerator type stdole.IUnknown: the stdole assembly has no IUnknown; .NET's IEnumerator is what GetEnumerator gives.
+	Public ReadOnly Property NewEnumPaymentsToFile() As System.Collections.IEnumerator
+		Get
+			NewEnumPaymentsToFile = mColPayments.GetEnumerator
+		End Get
+	End Property
 End Class

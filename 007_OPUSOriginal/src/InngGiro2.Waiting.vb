@@ -10,21 +10,6 @@ Partial Class InngGiro2
         Me.HentData()
     End Sub
 
-    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        Try
-            If GiroRs IsNot Nothing Then
-                ' If ADO cannot tell the count it reports -1, and nothing is printed.
-                If GiroRs.RecordCount > 0 Then  ' - skriv ut liste
-                    ' Applies the grid's current sort to the recordset so the printed overview
-                    ' follows the on-screen order.
-                    GiroRs.Sort = GetSortString()
-                    modFaktura.PrintFakturaOversikt(GiroRs)
-                End If
-            End If
-        Catch ex As Exception
-            ErrMod.VisErr(Me, ex, "InngGiro2.cmdPrint_Click")
-        End Try
-    End Sub
 
     Public Sub cmdExcel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim xlSet As New System.Data.DataSet()
@@ -331,97 +316,6 @@ Err_:
         OPUS.UI.General.UserMessage.ShowWarning(Me, LoadResString(8602) & " " & LoadResString(8601) & vbCrLf & vbCrLf & CStr(Err.Number) & " " & Err.Description & " PrintReminders")
     End Sub
 
-    Private Sub TapPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        Dim BetAmountModule As Double
-        Dim blnChargeInvoice As Boolean
-        Dim lngID As Integer
-        Dim blnNoPurre As Boolean
-        Dim lngRow As Integer
-
-        'UPGRADE_WARNING: Dimension of objRegBet has changed and its initialization may have changed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0EF536D0-AD3B-433C-B062-36A74F0F5B6C"'
-        Dim objRegBet As New RegBet
-
-        If DV.CurrentCell Is Nothing Then
-            OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4419))
-            Exit Sub
-        End If
-
-        If IsInvoicePaid() Then
-            Exit Sub
-        End If
-
-        lngRow = DV.CurrentCell.RowIndex
-        ' ADO Find searches forward from the current record, so the search starts from the first
-        ' row to reach IDs on either side of the last position.
-        GiroRs.MoveFirst()
-        lngID = DV.Rows(lngRow).Cells(11).Value
-        GiroRs.Find("ID=" & lngID)
-
-        ' An invoice with NoX above 0 and PL set can't be written off.
-        If IkkeNullTall(GiroRs.Fields("NoX").Value) > 0 Then
-            If GiroRs.Fields("PL").Value = True Then
-                'Continued may only exist one time
-                blnNoPurre = True
-            End If
-        End If
-
-        If blnNoPurre Then
-            OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4453) & vbCrLf & _
-                LoadResString(4454))
-            Exit Sub
-        End If
-
-        Select Case GiroRs.Fields("PurreStatus").Value
-            Case 0
-                blnChargeInvoice = False
-            Case 1
-                blnChargeInvoice = True
-                BetAmountModule = CDbl(objWkr.StdGebyr)
-            Case 2
-                blnChargeInvoice = True
-                BetAmountModule = CDbl(objWkr.StdInkassoGebyr)
-            Case Else
-                blnChargeInvoice = True
-                BetAmountModule = 0
-        End Select
-        ' The loss is only allowed on this path when the fee alone covers the remainder. RestBel
-        ' 70 with a fee of 70 gives 0 and stays chargeable; RestBel 500 gives 430 and clears the
-        ' flag. Status 0 never charges.
-        If blnChargeInvoice And (GiroRs.Fields("RestBel").Value - BetAmountModule) <= 0 Then
-            blnChargeInvoice = True
-        Else
-            blnChargeInvoice = False
-        End If
-
-        ' A row may be written off when column 23 is not the text "True", or when the remaining
-        ' amount is no more than the fee for its reminder status.
-        If DV.Rows(lngRow).Cells(23).Value.ToString <> "True" Or blnChargeInvoice Then
-            objRegBet.RID = DV.Rows(lngRow).Cells(15).Value
-            'Hent ansattaktørid hvis lønnsansatt 
-            If OPUS.Global.OpusGlobal.Instance.App.MinorType = Opus.Main.MinorApplicationType.RomeService AndAlso OPUS.Global.OpusGlobal.Instance.ActiveBusiness.ActorID = 2 Then
-                objRegBet.EmplyoeeActorID = DV.Rows(lngRow).Cells(1).Value
-            End If
-            objRegBet.PID = DV.Rows(lngRow).Cells(16).Value
-            objRegBet.ID = DV.Rows(lngRow).Cells(11).Value
-            objRegBet.sType = "Tap"
-            objRegBet.FaktL.Text = DV.Rows(lngRow).Cells(2).Value
-            objRegBet.Text = LoadResString(4441)
-
-            objRegBet.ShowDialog()
-            'UPGRADE_NOTE: Object objRegBet may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
-            objRegBet = Nothing
-            lngRow = DV.FirstDisplayedScrollingRowIndex
-            HentData()
-
-            If DV.Rows.Count > 0 Then
-                DV.FirstDisplayedScrollingRowIndex = lngRow
-            End If
-        Else
-            OPUS.UI.General.UserMessage.ShowInformation(Me, LoadResString(4442))
-            'Kan ikke tape. Bare kjøp hvor mer enn et purregebyr <> 0, kan tapes!
-            Exit Sub
-        End If
-    End Sub
 
     Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         On Error GoTo ERR_SS_RightClick
@@ -833,6 +727,93 @@ ERR_SS_RightClick:
         Next
     End Sub
 
+
+    ''' <summary>
+    ''' The order is deleted at Svea Finans first. Local data is touched only if that succeeds. On
+    ''' failure the controller's errorMessage is shown and nothing local changes.
+    ''' </summary>
+    Private Sub DeleteExportSvea(ByVal invoiceId As Integer, ByVal businessId As Integer, ByVal row As Integer)
+        If OPUS.UI.General.UserMessage.ShowQuestion(String.Format(ProjectResources.FAKTBET_QuestionUndoExport, "Svea Finans")) = DialogResult.Yes Then
+            Dim errorMessage As String = ""
+            Dim isOrderDeleted = (New OPUS.BusinessLogic.Controllers.SveaFinansController).DeleteOrder(invoiceId, businessId, errorMessage)
+
+            If isOrderDeleted Then
+                Dim export_batch_guid As String = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetExportetBatchGUID(invoiceId)
+                ' With no stored batch GUID, nothing local is undone, and no message or reload
+                ' follows.
+                If Not String.IsNullOrEmpty(export_batch_guid) Then
+                    ' New Guid throws FormatException if the stored text is not a valid GUID.
+                    Dim batch_guid As New Guid(export_batch_guid)
+                    ' This must be read before DeleteExportBatch, because it is looked up by the
+                    ' batch that is about to be removed.
+                    Dim invoiceStatusBeforeExport = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetInvoiceStatusBeforeExport(batch_guid)
+                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.DeleteExportBatch(batch_guid)
+                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.ResetInvoiceStatusAfterBatchDelete(invoiceId, invoiceStatusBeforeExport)
+                    OPUS.UI.General.UserMessage.ShowInformation(ProjectResources.FAKTBET_InvoiceExportUndoed)
+
+                    ' Reloads so the grid shows the restored status.
+                    Me.HentData()
+                End If
+            Else
+                OPUS.UI.General.UserMessage.ShowError(errorMessage)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub mUndoExport_Click(sender As Object, e As System.EventArgs)
+
+        ' The click only records the chosen action in GLBLong. No undo is done here.
+        GLBLong = MenuAction.UndoExport
+
+    End Sub
+
+
+    ''' <summary>
+    ''' CheckedChanged fires for the radio being unchecked too. Acting only on the checked one loads
+    ''' the data once per switch.
+    ''' </summary>
+    Private Sub AlleBehOpt_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+        If Not eventSender.Checked Then Exit Sub
+        BetAvtPB.Enabled = False
+        cmdExport.Enabled = False
+
+        ' In the all-clinics view, payment plan and export are off. Reminders and TapPB stay
+        ' available only for super users or the business checked below.
+        If Not GlbSuperBin Then
+            TapPB.Enabled = False
+            PurringPB.Enabled = False
+        End If
+        If OpusGlobal.Instance.App.MinorType = OPUS.Main.MinorApplicationType.CareSystemAdmin AndAlso CType(OpusGlobal.Instance.ActiveBusiness, OPUS.Data.Main.Actor).ActorID = OPUS.Main.ActiveBusiness.HelsesekretariatBPCS2 Then
+            'Has access to carry out invoice related tasks (i.e. Betal.avt etc)
+            PurringPB.Enabled = True
+            If OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.AdministerInvoice, OPUS.Main.Permission.ListAndPreview) Then
+                TapPB.Enabled = True
+            End If
+            If GlbExportInvoicePerOrganisationLicense Then
+                ' Export needs GrantedAll together with a connection to the active enterprise, or
+                ' SpecialAccess on its own.
+                If (OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.GrantedAll) And OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser) Or OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.SpecialAccess) Then
+                    cmdExport.Enabled = True
+                Else
+                    cmdExport.Enabled = False
+                End If
+            End If
+        End If
+        ' During Load the radio defaults fire this handler before Loaded is set. The guard stops a
+        ' premature HentData.
+        If Loaded Then HentData()
+    End Sub
+
+
+
+
+
+
+
+
+
+
     ''' <summary>
     ''' Runs one request from the other module: sets provider and patient scope, marks the given
     ''' rows, then opens at most one function and closes the form.
@@ -907,282 +888,6 @@ ERR_SS_RightClick:
         End If
     End Sub
 
-    ''' <summary>
-    ''' The order is deleted at Svea Finans first. Local data is touched only if that succeeds. On
-    ''' failure the controller's errorMessage is shown and nothing local changes.
-    ''' </summary>
-    Private Sub DeleteExportSvea(ByVal invoiceId As Integer, ByVal businessId As Integer, ByVal row As Integer)
-        If OPUS.UI.General.UserMessage.ShowQuestion(String.Format(ProjectResources.FAKTBET_QuestionUndoExport, "Svea Finans")) = DialogResult.Yes Then
-            Dim errorMessage As String = ""
-            Dim isOrderDeleted = (New OPUS.BusinessLogic.Controllers.SveaFinansController).DeleteOrder(invoiceId, businessId, errorMessage)
-
-            If isOrderDeleted Then
-                Dim export_batch_guid As String = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetExportetBatchGUID(invoiceId)
-                ' With no stored batch GUID, nothing local is undone, and no message or reload
-                ' follows.
-                If Not String.IsNullOrEmpty(export_batch_guid) Then
-                    ' New Guid throws FormatException if the stored text is not a valid GUID.
-                    Dim batch_guid As New Guid(export_batch_guid)
-                    ' This must be read before DeleteExportBatch, because it is looked up by the
-                    ' batch that is about to be removed.
-                    Dim invoiceStatusBeforeExport = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetInvoiceStatusBeforeExport(batch_guid)
-                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.DeleteExportBatch(batch_guid)
-                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.ResetInvoiceStatusAfterBatchDelete(invoiceId, invoiceStatusBeforeExport)
-                    OPUS.UI.General.UserMessage.ShowInformation(ProjectResources.FAKTBET_InvoiceExportUndoed)
-
-                    ' Reloads so the grid shows the restored status.
-                    Me.HentData()
-                End If
-            Else
-                OPUS.UI.General.UserMessage.ShowError(errorMessage)
-            End If
-        End If
-
-    End Sub
-
-    Private Sub mUndoExport_Click(sender As Object, e As System.EventArgs)
-
-        ' The click only records the chosen action in GLBLong. No undo is done here.
-        GLBLong = MenuAction.UndoExport
-
-    End Sub
-
-    Private Sub AKontoBetPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        Try
-
-            Dim obj As New RegBet
-            ' An on-account payment needs a fetched patient. The invoice and payment-method fields
-            ' are hidden because no invoice is involved.
-            If GLBPID > 0 Then
-                If Not GlbSuperBin Then
-                    obj.RID = pubCID
-                Else
-                    obj.RID = VB6.GetItemData(cboClinic, cboClinic.SelectedIndex)
-                End If
-
-                obj.PID = GLBPID
-                obj.lbl0.Visible = False
-                obj.lbl1.Visible = False
-                obj.FaktL.Visible = False
-                obj.BelL.Visible = False
-                obj.KortOpt.Visible = False
-                obj.KKortOpt.Visible = False
-                obj.KontantOpt.Visible = False
-                ' Only Sweden shows the invoiced checkbox.
-                If OpusLang = 1 Then
-                    obj.chkFakturerad.Visible = True
-                End If
-                obj.Text = LoadResString(4414)
-                obj.ShowDialog()
-                obj = Nothing
-            Else
-                UserMessage.ShowWarning(Me, LoadResString(4415))
-            End If
-        Catch ex As System.Exception
-            VisErr(Me, ex, "InngGiro2.AKontoBetPB_Click")
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' CheckedChanged fires for the radio being unchecked too. Acting only on the checked one loads
-    ''' the data once per switch.
-    ''' </summary>
-    Private Sub AlleBehOpt_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
-        If Not eventSender.Checked Then Exit Sub
-        BetAvtPB.Enabled = False
-        cmdExport.Enabled = False
-
-        ' In the all-clinics view, payment plan and export are off. Reminders and TapPB stay
-        ' available only for super users or the business checked below.
-        If Not GlbSuperBin Then
-            TapPB.Enabled = False
-            PurringPB.Enabled = False
-        End If
-        If OpusGlobal.Instance.App.MinorType = OPUS.Main.MinorApplicationType.CareSystemAdmin AndAlso CType(OpusGlobal.Instance.ActiveBusiness, OPUS.Data.Main.Actor).ActorID = OPUS.Main.ActiveBusiness.HelsesekretariatBPCS2 Then
-            'Has access to carry out invoice related tasks (i.e. Betal.avt etc)
-            PurringPB.Enabled = True
-            If OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.AdministerInvoice, OPUS.Main.Permission.ListAndPreview) Then
-                TapPB.Enabled = True
-            End If
-            If GlbExportInvoicePerOrganisationLicense Then
-                ' Export needs GrantedAll together with a connection to the active enterprise, or
-                ' SpecialAccess on its own.
-                If (OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.GrantedAll) And OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser) Or OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.SpecialAccess) Then
-                    cmdExport.Enabled = True
-                Else
-                    cmdExport.Enabled = False
-                End If
-            End If
-        End If
-        ' During Load the radio defaults fire this handler before Loaded is set. The guard stops a
-        ' premature HentData.
-        If Loaded Then HentData()
-    End Sub
-
-    Private Sub DelBetPB_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
-        Dim IsFinans As Boolean
-        Try
-
-            If Dv.CurrentCell IsNot Nothing Then
-                If IsInvoicePaid() Then
-                    Exit Sub
-                End If
-                Dim rowIdong As Integer = Dv.CurrentCell.RowIndex
-                Dim PID As Integer = Dv.Rows(rowIdong).Cells(16).Value
-
-                ' The warning only informs. The partial payment dialog still opens afterwards.
-                If OpusLang = 0 AndAlso CInt(Dv.Rows(rowIdong).Cells(3).Value) = -32000 Then
-                    UserMessage.ShowWarning(ProjectResources.FAKTBET_ReturnRejectedPayments)
-                End If
-
-                ' In Denmark, invoices for business, clinic or municipality contacts get no
-                ' partial payment dialog here.
-                Select Case OpusLang
-                    Case 0 'Norge
-                    Case 1 'Sverige
-                    Case 2 'Danmark
-                        Dim splitCategory = IsTypeOfContact(PID)
-                        If splitCategory = frmSplitAmount.EnumSplitCategory.opBusiness _
-                            OrElse splitCategory = frmSplitAmount.EnumSplitCategory.opClinic _
-                            OrElse splitCategory = frmSplitAmount.EnumSplitCategory.opMunicipality Then
-                            IsFinans = True
-                        End If
-                    Case 3 'Finland
-                    Case 4 'Germany
-
-                End Select
-
-                If Not IsFinans Then
-                    ' Payments can only be registered on rows of the logged-in clinic (column 15),
-                    ' unless pubCID is 585265.
-                    If pubCID = Dv.Rows(rowIdong).Cells(15).Value Or pubCID = 585265 Then
-                        Dim myRegBet As New RegBet
-                        myRegBet.RID = Dv.Rows(rowIdong).Cells(15).Value
-                        myRegBet.FullBet = False
-                        myRegBet.PID = PID
-                        myRegBet.ID = Dv.Rows(rowIdong).Cells(11).Value
-                        myRegBet.FaktL.Text = Dv.Rows(rowIdong).Cells(2).Value.ToString
-                        myRegBet.Text = LoadResString(4420)
-                        myRegBet.Status = Dv.Rows(rowIdong).Cells(9).Value
-                        myRegBet.ShowDialog()
-                        ' The scroll position is saved before the reload so the list stays where
-                        ' the user was.
-                        rowIdong = Dv.FirstDisplayedScrollingRowIndex
-                        HentData()
-
-                        If Dv.Rows.Count > 0 Then Dv.FirstDisplayedScrollingRowIndex = rowIdong
-                    Else
-                        UserMessage.ShowWarning(Me, LoadResString(4421))
-                    End If
-                End If
-
-            Else
-                UserMessage.ShowInformation(Me, LoadResString(4419))
-            End If
-        Catch ex As Exception
-            VisErr(Me, ex, "InngGiro2.DelBetPB_Click")
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' RID comes from the clinic selector for super users, otherwise from the logged-in clinic. The
-    ''' dialog result is returned to the raiser of the regress event.
-    ''' </summary>
-    Private Function RegisterRegressPayment(ByVal eventSender As Object, ByVal e As OPUS.Global.RegisterRegressEventArgs) As System.Windows.Forms.DialogResult
-        Dim myRegBet As New RegBet
-        If Not GlbSuperBin Then
-            myRegBet.RID = pubCID
-        Else
-            myRegBet.RID = VB6.GetItemData(cboClinic, cboClinic.SelectedIndex)
-        End If
-        myRegBet.PID = e.PatientActorId
-        myRegBet.ID = e.BetalingID
-        myRegBet.FaktL.Text = e.InvoiceNo.ToString
-        myRegBet.sType = "Regress"
-        Dim res As System.Windows.Forms.DialogResult = myRegBet.ShowDialog()
-        myRegBet = Nothing
-        Return res
-    End Function
-
-    Private Sub FullBetPB_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
-        Try
-
-            Dim tmpVar As Integer, Pbel As Double
-            Dim IsFinans As Boolean
-            Dim splitCategory As frmSplitAmount.EnumSplitCategory
-
-            Dim PID As Integer
-
-            Dim myRegBet As New RegBet
-            If Dv.CurrentCell IsNot Nothing Then ' Finnes det ingen linjer kan man ikke velge desel.kod=NullStr. Finnes ingen linje er CellValue = ""
-                If IsInvoicePaid() Then
-                    Exit Sub
-                End If
-                tmpVar = Dv.CurrentCell.RowIndex
-                If pubCID = Dv.Rows(tmpVar).Cells(15).Value Or pubCID = 585265 Then
-                    IsFinans = False
-
-                    Select Case OpusLang
-                        Case 0  'Norge
-                        Case 1 'Sverige
-                        Case 2 'Danmark
-                            PID = Dv.Rows(tmpVar).Cells(16).Value
-                            splitCategory = IsTypeOfContact(PID)
-                            If splitCategory = frmSplitAmount.EnumSplitCategory.opBusiness _
-                                OrElse splitCategory = frmSplitAmount.EnumSplitCategory.opClinic _
-                                OrElse splitCategory = frmSplitAmount.EnumSplitCategory.opMunicipality Then
-                                IsFinans = True
-                            End If
-                        Case 3 'Finland
-                        Case 4 'Tyskland
-
-                    End Select
-
-                    ' In Denmark, business, clinic and municipality invoices are split as a
-                    ' percentage instead of paid in full. DefInstance is cleared so the next split
-                    ' starts with a new form.
-                    If IsFinans Then
-                        With frmSplitAmount.DefInstance
-                            .opEnumSplitCategory = splitCategory
-                            .opEnumSplitType = frmSplitAmount.EnumSplitType.opPercentage
-                            .lngPaymentID = Dv.Rows(tmpVar).Cells(11).Value
-                            .lngPid = Dv.Rows(tmpVar).Cells(16).Value
-                            .ShowDialog()
-                            frmSplitAmount.DefInstance = Nothing
-
-                        End With
-                    Else
-
-                        myRegBet.RID = Dv.Rows(tmpVar).Cells(15).Value
-                        myRegBet.FullBet = True
-                        myRegBet.PID = Dv.Rows(tmpVar).Cells(16).Value
-                        myRegBet.ID = Dv.Rows(tmpVar).Cells(11).Value
-                        ' Column 22 holds the invoice amount handed to the full payment dialog.
-                        myRegBet.dblFaktBel = Dv.Rows(tmpVar).Cells(22).Value ' Dokumentasjon
-                        myRegBet.FaktL.Text = Dv.Rows(tmpVar).Cells(2).Value.ToString
-                        myRegBet.Text = LoadResString(4422)
-                        myRegBet.Status = Dv.Rows(tmpVar).Cells(9).Value
-                        myRegBet.ShowDialog()
-                        myRegBet = Nothing
-                    End If
-                    HentData()
-
-                    ' The selected row is only scrolled to again when it still exists after the
-                    ' reload, since paid rows may leave the list.
-                    If Dv.Rows.Count > 0 And Dv.Rows.Count > tmpVar Then Dv.FirstDisplayedScrollingRowIndex = tmpVar
-                Else
-                    UserMessage.ShowWarning(Me, LoadResString(4421))
-                End If
-            Else
-                UserMessage.ShowInformation(Me, LoadResString(4419))
-            End If
-            ' Focus is returned to the grid so the keyboard works right after the dialog.
-            Dv.Select()
-        Catch ex As Exception
-            VisErr(Me, ex, "InngGiro2.FullBetPB_Click")
-        End Try
-    End Sub
-
     Private Sub HistPB_Click(sender As Object, e As EventArgs)
         OpenExportedInvoiceHistory()
     End Sub
@@ -1230,6 +935,14 @@ ErrorHandler:
 		PurringPB.Enabled = True
 	End Sub
 
+    Private Function CredicareRollbackActive(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData), settings As DataTable) As Boolean
+        ' A stored rollback setting applies without asking. Otherwise the user decides.
+        If IsRollbackForFeesSet(settings) Then
+            Return True
+        End If
+        Return ReminderQuestion(invoices)
+    End Function
+
     Private Function ReminderQuestion(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As Boolean
         Dim answer As Boolean = True
         Dim invoicesWithFeesToRollback As String = ListInvoicesWithReminderFees(invoices)
@@ -1249,13 +962,5 @@ ErrorHandler:
     Private Sub PurringPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         OpenReminder()
     End Sub
-
-    Private Function CredicareRollbackActive(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData), settings As DataTable) As Boolean
-        ' A stored rollback setting applies without asking. Otherwise the user decides.
-        If IsRollbackForFeesSet(settings) Then
-            Return True
-        End If
-        Return ReminderQuestion(invoices)
-    End Function
 
 End Class

@@ -72,3 +72,8 @@ Friend Enum LanguageCodes As Short
     Swedish = 2
     Other = 5
 End Enum
+
+' modFaktura.GenerateReportTextQuery (s8-economy) compares OpusLang with Languages.Norwegian: Norway's index under that name.
+Friend Enum Languages As Short
+    Norwegian = 1
+End Enum

@@ -1350,4 +1350,412 @@ setCardNbrError:
 
 #End Region
 
+    Public Function PurchaseManual(ByVal cardNumber As String, ByVal expirationDate As String) As ppResultType
+        On Error GoTo pppCloseError
+        tmrMsg = New System.Timers.Timer()
+
+        PreparePosPayWindow(ProjectResources.modCAT_PosPayPayment)
+        lReversal = 0
+        sStatus = "   "
+
+        SetPosRef()
+        SetManualCardNumber(cardNumber, expirationDate)
+        ClearReceiptData()
+
+        Select Case State
+
+            Case ppStateType.ppIdle
+                StartPosPayTransaction(pppRequestType.RequestPurchaseManual)
+                frmStatus.ShowDialog()
+                Return ppResultType.ppSuccess
+
+            Case Else
+                UserMessage.ShowError(ProjectResources.OpusPosPay_PosPayNotReady)
+                Return ppResultType.ppFailure
+
+        End Select
+
+pppCloseError:
+        POSPayState = ppStateType.ppClosed
+        POSPayResult = ppResultType.ppFailure
+
+        Return ppResultType.ppFailure
+    End Function
+
+    ''' <summary>
+    ''' Start the ReturnRequest request
+    ''' </summary>
+    ''' <remarks>Set the staus window, then start the refund</remarks>
+    Public Function Refund() As ppResultType
+
+        On Error GoTo pppCloseError
+        tmrMsg = New System.Timers.Timer()
+
+        PreparePosPayWindow(ProjectResources.modCAT_PosPayRefund)
+        lReversal = 0
+        sStatus = "   "
+        SetPosRef()
+        SetManualCardNumber()
+        ClearReceiptData()
+
+        Select Case State
+
+            Case ppStateType.ppIdle
+                StartPosPayTransaction(pppRequestType.RequestReturn)
+                frmStatus.ShowDialog()
+                Return ppResultType.ppSuccess
+
+            Case Else
+                UserMessage.ShowError(ProjectResources.OpusPosPay_PosPayNotReady)
+                Return ppResultType.ppFailure
+
+        End Select
+
+pppCloseError:
+
+        POSPayState = ppStateType.ppClosed
+        POSPayResult = ppResultType.ppFailure
+
+        Return ppResultType.ppFailure
+
+	End Function
+
+    ''' <summary>
+    ''' Start the PurchaseRequest request
+    ''' </summary>
+    ''' <remarks>Set the staus window, then start the purchase</remarks>
+	Public Function Purchase() As ppResultType
+
+		On Error GoTo pppCloseError
+        ' A new timer per transaction. Assigning the WithEvents field moves the Elapsed handler to
+        ' this timer.
+        tmrMsg = New System.Timers.Timer()
+
+        PreparePosPayWindow(ProjectResources.modCAT_PosPayPayment)
+        lReversal = 0
+        sStatus = "   "
+
+        ' SetPosRef sets the state to ppIdle on success and to ppClosed on any error, for example
+        ' an empty or non-numeric stored sequence number. The State check below depends on this,
+        ' and it also discards any state left from the previous transaction.
+        SetPosRef()
+        SetManualCardNumber()
+        ClearReceiptData()
+
+        Select Case State
+
+			Case ppStateType.ppIdle
+                StartPosPayTransaction(pppRequestType.RequestPurchase)
+                ' ShowDialog blocks until the window closes with CloseOK set. ppSuccess only means
+                ' the window ran, so the caller must read State, Trans, Status and Reversal for
+                ' the outcome.
+                frmStatus.ShowDialog()
+                Return ppResultType.ppSuccess
+
+            Case Else
+                UserMessage.ShowError(ProjectResources.OpusPosPay_PosPayNotReady)
+                Return ppResultType.ppFailure
+
+        End Select
+
+pppCloseError:
+
+        POSPayState = ppStateType.ppClosed
+        POSPayResult = ppResultType.ppFailure
+
+        Return ppResultType.ppFailure
+
+    End Function
+
+	''' <summary>
+    ''' Confirm and close transaction window or send a subsequent request to the terminal if in busy mode
+    ''' Accessible via the SEND button
+	''' </summary>
+	Private Sub cmdSend_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles frmStatus.Send
+
+		' Hide Control Nr from UI. Not applicable in this scenario
+		frmStatus.CtrlNrTxtVisible(False)
+		frmStatus.CtrlNrLblVisible(False)
+
+		Select Case State
+            ' The idle state is reached immediately from the Purchase, Refund and PurchaseManual methods
+            Case ppStateType.ppIdle
+                ' The first request of a transaction is sent from here, through
+                ' StartPosPayTransaction.
+                frmStatus.SetAnswerText("")
+                pppSendRequest(_terminalRequest)
+            Case ppStateType.ppHold
+                ' An empty code is refused, and the input is shown again because it was hidden at
+                ' the top of this handler.
+                If frmStatus.txtCtrlNr.Text = "" Then
+                    UserMessage.ShowWarning(ProjectResources.OpusPosPay_EnterAuthorizationNumber)
+                    frmStatus.CtrlNrTxtVisible(True)
+                    frmStatus.CtrlNrLblVisible(True)
+                Else
+                    ' Send Authorisation Code
+                    pppAuthorizeRequest((frmStatus.txtCtrlNr.Text))
+                End If
+            ' "Close" buttons
+            Case ppStateType.ppAuthorized, ppStateType.ppReversed, ppStateType.ppDenied
+                frmStatus.CloseOK = True
+                frmStatus.Close()
+			Case ppStateType.ppError
+				' Close transaction
+				frmStatus.CloseOK = True
+                frmStatus.Close()
+
+			' A press while a request is pending is ignored, so it cannot start a second request.
+			Case ppStateType.ppBusy
+				' Do nothing
+				Exit Sub
+			Case Else
+				' Do nothing
+		End Select
+
+	End Sub
+
+	''' <summary>
+	''' Terminate the transaction
+	''' </summary>
+    Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles frmStatus.Cancel
+        Dim RetVal As Integer
+
+		' Hide Control Nr from UI. Not applicable in this scenario
+		frmStatus.CtrlNrTxtVisible(False)
+		frmStatus.CtrlNrLblVisible(False)
+
+		Select Case State
+			Case ppStateType.ppIdle
+				' Cancel transaction
+				frmStatus.CloseOK = True
+				frmStatus.Close()
+				Exit Sub
+			Case ppStateType.ppHold
+				RetVal = pppCancelRequest()
+				Exit Sub
+			' Confirming sends a reversal. On success pppSendRequest sets the state to ppBusy, and
+			' the later completion event decides the result. Reversal stays 0 on this path.
+			Case ppStateType.ppAuthorized
+                ' Cancelling a transaction after Authorisation
+                ' Ask user for confirmation
+                If UserMessage.ShowWarningQuestion(ProjectResources.OpusPosPay_QuestionCancelTransaction) = System.Windows.Forms.DialogResult.Yes Then
+                    ' Automatic cancellation approved
+                    frmStatus.SetAnswerText(ProjectResources.OpusPosPay_CancelingTransaction)
+                    frmStatus.CancelVisible(False)
+                    frmStatus.SetAnswerText("")
+                    ' Lets the window repaint with Cancel hidden before the blocking request call.
+                    Application.DoEvents()
+
+                    RetVal = pppSendRequest(pppRequestType.RequestReversal)
+
+					frmStatus.CancelVisible(True)
+					If RetVal = 0 Then
+						' Reversal successful
+						' Set OK button to Close
+                        frmStatus.SetCancelText(ProjectResources.OpusPosPay_CmdCancel)
+                        TransState = ppStateType.ppReversed
+					Else
+                        If RetVal = pppStatusCode.ProcessBusy Then
+                            frmStatus.CancelVisible(True)
+                        End If
+                    End If
+                End If
+            ' Only asks the terminal to cancel. The outcome arrives as a completion event, and
+            ' 1510 or 1511 map to pppCancelled.
+            Case ppStateType.ppBusy
+                RetVal = pppCancelRequest()
+                Exit Sub
+            Case ppStateType.ppDenied
+                ' Cancel transaction
+                frmStatus.CloseOK = True
+                frmStatus.Close()
+                Exit Sub
+            Case ppStateType.ppError
+                ' Cancel transaction
+                frmStatus.CloseOK = True
+                frmStatus.Close()
+
+            Case Else
+				' do nothing
+
+		End Select
+	End Sub
+
+	''' <summary>
+	''' Initiate the transaction
+	''' </summary>
+	''' <param name="terminalRequest">pppRequestType Enum purchase, refund, cancel etc.</param>
+	Private Sub StartPosPayTransaction(ByVal terminalRequest As pppRequestType)
+		_terminalRequest = terminalRequest
+		' Calls the Send handler directly. Callers check first that the state is ppIdle, so this
+		' sends _terminalRequest.
+		cmdSend_Click(frmStatus.cmdSend, New System.EventArgs)
+	End Sub
+
+    ''' <summary>
+    ''' Set a unique POS Reference number and update the sequence number for the session
+    ''' </summary>
+	Public Function SetPosRef() As ppResultType
+		Dim UniqueID As String
+		Dim sTmp As New Microsoft.VisualBasic.Compatibility.VB6.FixedLengthString(7)
+
+		On Error GoTo setRefNoError
+
+        ' The 11 zeros set the width that PadNumString keeps for the POS reference. The width
+        ' comes from this literal, not from the VBFixedString attribute.
+        pppFields.ReqPosRef = "00000000000"
+        ' Build unique terminal reference using a number composed of:
+        ' a value that has a one-to-one relationship with an hour of the current quarter of the current year
+        ' & day & hour & minute & second
+
+        UniqueID = CStr(Month(Now) Mod 3 * 30 * 24 * 3600 + _
+                        DateAndTime.Day(Now) * 24 * 3600 + _
+                        Hour(Now) * 3600 + _
+                        Minute(Now) * 60 + _
+                        Second(Now))
+
+        ' Zero-pads to 7 digits, e.g. 86412 becomes "0086412".
+        PadNumString(sTmp.Value, UniqueID)
+        ' Prefix the value with the terminal ID
+        UniqueID = CStr(TerminalID) & sTmp.Value
+        PadNumString(pppFields.ReqPosRef, UniqueID)
+        SeqNbr = GetNextSequenceNumber()
+        POSPayState = ppStateType.ppIdle
+        POSPayResult = ppResultType.ppSuccess
+
+        Return SetPosRef
+
+setRefNoError:
+
+        SetPosRef = ppResultType.ppFailure
+        POSPayState = ppStateType.ppClosed
+        POSPayResult = ppResultType.ppFailure
+
+        Return SetPosRef
+
+    End Function
+
+    ''' <summary>
+    ''' Send a request
+    ''' </summary>
+    ''' <param name="ReqType">pppRequestType</param>
+    ''' <remarks>Start the terminal and let communication proceed through the events</remarks>
+	Private Function pppSendRequest(ByRef ReqType As pppRequestType) As Integer
+
+		Dim lRetVal As Integer
+        Dim sReqData As String = ""
+
+		Dim reqProfile As Short
+		On Error GoTo pppSendRequestError
+		' Set default request profile
+		reqProfile = 1
+
+		' Bind relevant pppFields according to request type
+		Select Case ReqType
+			Case pppRequestType.RequestPurchase
+				sReqData = SetField("r0", "PU")
+			Case pppRequestType.RequestPurchaseWithCashback
+				sReqData = SetField("r0", "PC")
+			Case pppRequestType.RequestReturn
+                sReqData = SetField("r0", "RT")
+			Case pppRequestType.RequestReversal
+				sReqData = SetField("r0", "RV")
+			Case pppRequestType.RequestPurchaseManual
+                sReqData = SetField("r0", "MPU")
+			Case pppRequestType.RequestReturnManual
+				sReqData = SetField("r0", "MRT")
+			Case pppRequestType.RequestOnlineReconciliation
+                sReqData = SetField("r0", "OR")
+			Case pppRequestType.RequestReportData
+                sReqData = SetField("r0", "RP")
+			Case pppRequestType.RequestPreAuthorisation
+                sReqData = SetField("r0", "PA")
+			Case pppRequestType.RequestPreAuthorisationManual
+				sReqData = SetField("r0", "MPA")
+            Case pppRequestType.RequestPreAuthorisationAdjust
+                sReqData = SetField("r0", "PJ")
+            Case pppRequestType.RequestPreAuthorisationClose
+                sReqData = SetField("r0", "CP")
+            ' An unmapped request type sends no r0 tag.
+            Case Else
+		End Select
+
+		' Add fields that are common to most requests
+		sReqData &= SetField("r1", pppFields.ReqPosRef)
+		sReqData &= SetField("r2", pppFields.ReqOperID)
+		sReqData &= SetField("a0", pppFields.ReqTotAmount)
+        ' The currency tag is added only when a currency has been set.
+        If CurrencyCode <> "" Then sReqData &= SetField("ac", CurrencyCode)
+        sReqData &= SetField("t1", pppFields.ReqSelMerchantID)
+		sReqData &= SetField("t2", pppFields.ReqSelTermID)
+
+		' Only the manual purchase goes through PurchaseManual. The manual card number and expiry
+		' travel only on this path, and sReqData is then used just for the log.
+		If ReqType = pppRequestType.RequestPurchaseManual Then
+			' Send the request
+			ppp.PurchaseManual(reqProfile, pppFields.ReqPosRef, pppFields.ReqOperID, pppFields.ReqTotAmount, 0, "", 0, pppFields.ReqManCardNo, pppFields.ReqExpiryDate, 0, pppFields.ReqSelMerchantID, pppFields.ReqSelTermID, lRetVal, "")
+		Else
+			' Send the request
+			ppp.SendRequest(reqProfile, sReqData, lRetVal)
+		End If
+
+		' List the data to be sent
+		AddRequestToList(reqProfile, sReqData, lRetVal)
+
+		If lRetVal = 0 Then
+            ' Save new sequence number
+            OpusGlobal.Instance().Setting.SaveSetting(ConfigConstants.CFG_SHOP, ConfigConstants.KEY_POSPAY_SEQ_NBR, SeqNbr)
+
+			frmStatus.SetAnswerText("")
+			frmStatus.SendVisible(False)
+			POSPayState = ppStateType.ppBusy
+			POSPayResult = ppResultType.ppSuccess
+		Else
+			ShowRetValText(lRetVal)
+			' ProcessBusy leaves the state unchanged, normally ppIdle, so pressing Send again
+			' retries the same request.
+			If lRetVal = pppStatusCode.ProcessBusy Then
+				' This has probably occurred since last event
+				' check for a response in pppGetResponse
+			Else
+				POSPayState = ppStateType.ppError
+				POSPayResult = ppResultType.ppFailure
+			End If
+		End If
+
+        Return lRetVal
+
+pppSendRequestError:
+
+		POSPayState = ppStateType.ppError
+		POSPayResult = ppResultType.ppFailure
+		' Any runtime error in this function returns 1, which callers treat as a failed send. No
+		' text is shown for it.
+		Return 1
+
+	End Function
+
+	''' <summary>
+	''' Get next transaction sequence number
+	''' </summary>
+	''' <returns>Integer value</returns>
+	Private Function GetNextSequenceNumber() As Integer
+
+		Dim SeqNbr As Integer
+
+		Dim stmp As String
+		stmp = OpusGlobal.Instance().Setting.GetSetting(ConfigConstants.CFG_SHOP, ConfigConstants.KEY_POSPAY_SEQ_NBR)
+		' CType raises on an empty or non-numeric setting. SetPosRef catches that and sets the
+		' state to ppClosed, so the purchase is refused as not ready.
+		lLastSentSeqNbr = CType(stmp, Integer)
+		' Wraps so the number stays in 1..9999 and fits the 4-character sSeqNo. 9999 is followed
+		' by 1. The incremented value is only stored after the terminal accepts a request, so a
+		' failed send reuses the same number.
+		If lLastSentSeqNbr >= 9999 Then lLastSentSeqNbr = 0
+		SeqNbr = lLastSentSeqNbr + 1
+
+		Return SeqNbr
+
+	End Function
+
 End Class

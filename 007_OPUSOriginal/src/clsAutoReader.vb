@@ -36,4 +36,15 @@ Partial Friend Class clsAutoReader
 	Private Sub Class_Terminate_Renamed()
 		AutoReader = Nothing
 	End Sub
+	''' <summary>
+	''' The received array and True are passed on unchanged to CreateInterestInvoice.
+	''' </summary>
+	Private Sub AutoReader_CreateInterestInvoice2(ByRef arrBet() As Rallavik.AutoReader.clsUOAutoReader.InterestInvoice2)
+		On Error Resume Next
+		Call CreateInterestInvoice(True, arrBet)
+		Exit Sub
+LocalErr: 
+           Call UserMessage.ShowError(Me, CStr(Err.Number) & " " & Err.Description & " AutoReader_CreateInterestInvoice")
+	End Sub
+
 End Class

@@ -33,4 +33,43 @@ Imports OPUS.UI.Main
     End Sub
 
 
+    Public Sub OpenReports2()
+        On Error GoTo OpenReports_Error
+
+        strMsg = LoadResString(10020)
+        objUOAutoReader = Me
+
+        Dim frmReports As New frmAutoReadReports
+        frmReports.ShowDialog()
+
+        Exit Sub
+
+OpenReports_Error:
+
+        MsgBox(Err.Description & ", " & Err.Source & " clsUOAutoReader.OpenReports")
+    End Sub
+
+    ''' <summary>
+    ''' Errors are shown in a message box and not raised, so the caller never learns that the form
+    ''' failed.
+    ''' </summary>
+    Public Sub AutoRead2(ByVal autoReadType As BusinessLogic.Enums.AutoReadEnum)
+        On Error GoTo AutoRead_Error
+
+        strMsg = LoadResString(10020)
+        objUOAutoReader = Me
+
+        Dim f As New frmAutoRead
+        ' Set before ShowDialog, which blocks until the form closes, so the read type is in place
+        ' when the form loads.
+        f._autoReadType = autoReadType
+        f.ShowDialog()
+
+        Exit Sub
+
+AutoRead_Error:
+
+        MsgBox(Err.Description & ", " & Err.Source & " clsUOAutoReader.AutoRead")
+    End Sub
+
 End Class

@@ -689,7 +689,7 @@ Error_Renamed:
                 .D4.Text = sHeader(4)
             End If
 
-            PrintReport(obj, PrintType.List)
+            PrintUI.PrintReport(obj, PrintType.List)
 
         End With
         Exit Sub

@@ -818,7 +818,7 @@ err_HentData:
 				.D4.Text = sCriteria(4)
 			End If
 			
-			PrintReport(rptGrid, 7000)
+			PrintUI.PrintReport(rptGrid, 7000)
 		End With
 		rptGrid = Nothing
 		Exit Sub

@@ -182,7 +182,7 @@ Friend Class frmQueryAuditDB
         rptObj.PageSettings.Margins.Left = 0.8
         rptObj.PageSettings.Margins.Top = 0.7
         rptObj.PageSettings.Margins.Bottom = 0.2
-        PrintReport(rptObj, Me.TDBGrid.Text, UI.General.PrintType.Standard)
+        PrintUI.PrintReport(rptObj, Me.TDBGrid.Text, UI.General.PrintType.Standard)
         TDBGrid.Splits(0).DisplayColumns(1).Width = 50
         TDBGrid.Splits(0).DisplayColumns(2).Width = 50
         TDBGrid.Splits(0).DisplayColumns(6).Width = 50

@@ -179,7 +179,7 @@ Partial Friend Class frm_TraumeD
             .wrkNavn.Text = objWkr.Name
 
 
-            Call PrintReport(Skjema, LoadResString(5793), PrintType.Normal)
+            Call PrintUI.PrintReport(Skjema, LoadResString(5793), PrintType.Normal)
 
         End With
 

@@ -309,4 +309,21 @@ Partial Public Module modFaktura
         End If
     End Sub
 
+    Public Sub PrintTVR99(ByRef PID As Integer, ByRef TVRID As Integer, ByRef RID As Integer, Optional ByRef lngFaktID As Integer = 0)
+        Dim rpt As rptTVR99
+        On Error Resume Next
+        rpt = New rptTVR99
+        With rpt
+            ' A non-zero invoice id takes precedence, and TVRID and PID are then not set.
+            If lngFaktID <> 0 Then
+                .FaktID = lngFaktID
+            Else
+                .TVRID = TVRID
+                .PID = PID
+            End If
+        End With
+        PrintUI.PrintReport(rpt, PrintType.ReReport)
+        rpt = Nothing
+    End Sub
+
 End Module

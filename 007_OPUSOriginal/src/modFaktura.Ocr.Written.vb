@@ -3,6 +3,8 @@
 ' the reference (modFakturaFaks.Forms, modFaktura.3.Forms): the KID is the invoice number [No] followed by MakeNoX, made into
 ' an OCR by MakeNOCR with the business's OCRID, and saved to Betaling.OCR when the invoice has none yet; a stored one is reused.
 ' The setting is the business's own UseOCR (BusinessActor.UseOCR, which WkrPrint.UseOCR reads for the active business).
+' SaveOCR (s8-economy) stood nowhere too: the prints that make an invoice's OCR themselves (modFaktura.3/.5/.14/.2.2/.4.2,
+' modFakturaFaks) store it with it, as CreateOCR stores the one it makes.
 Imports System.Data.SqlClient
 Imports OPUS.BusinessLogic.DA
 
@@ -44,4 +46,10 @@ Partial Public Module modFaktura
         Return strOCR
     End Function
 
+    Public Sub SaveOCR(ByVal invoiceID As Integer, ByVal ocr As Object)
+        Dim params As New List(Of SqlParameter)
+        params.Add(New SqlParameter("@OCR", CStr(ocr)))
+        params.Add(New SqlParameter("@ID", invoiceID))
+        DatabaseFactory.ExecuteNonQuery("UPDATE Betaling SET OCR = @OCR WHERE ID = @ID", Nothing, params)
+    End Sub
 End Module

@@ -24,4 +24,22 @@ Partial Module modGeneral
     End Function
 
 
+    Public Sub PrintReport(ByVal reportId As Integer, ByVal reportType As Short, ByVal preview As Boolean)
+        Dim rpt As New rptAutoRead
+
+        rpt.ID = reportId
+        rpt.intType = reportType
+
+        ' The preview needs the report run first so its Document exists; the print branch hands it
+        ' over unrun.
+        If preview Then
+            rpt.Run()
+            Dim printer As New DataDynamics.ActiveReports.Interop.SystemPrinter()
+            Dim f As New frmPrintPreview(rpt, rpt.Document.Name, printer)
+            f.ShowDialog()
+        Else
+            PrintUI.PrintReport(rpt, PrintType.reportFios)
+        End If
+    End Sub
+
 End Module

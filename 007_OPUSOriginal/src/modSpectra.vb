@@ -35,4 +35,23 @@ Partial Module modSpectra
     Public Const CM_SCOCLIMSG As Integer = 1124
 
 
+    ''' <summary>
+    ''' Every message, this one included, is passed on to the procedure held in lpPrevWndProc. That
+    ''' value must be set before any message arrives.
+    ''' </summary>
+    Public Function ScoWindowProc(ByVal hw As Integer, ByVal uMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+
+        Select Case uMsg
+            Case CM_SCOCLIMSG
+                ' The message only enables MsgTimer, so result polling runs later from the timer
+                ' and not inside the window procedure.
+                frmSpectra.DefInstance.MsgTimer.Enabled = True
+            Case Else
+                ' Simply process the Windows message
+        End Select
+        'Call our new window procedure
+        ScoWindowProc = CallWindowProc(lpPrevWndProc, hw, uMsg, wParam, lParam)
+
+    End Function
+
 End Module

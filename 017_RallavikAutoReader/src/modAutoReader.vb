@@ -22,6 +22,9 @@ Public Module modAutoReader
         opSEBGMax = 7
         opTotalIN = 8
         opP27 = 9
+        ' 007's rptAutoRead names the two Danish systems (1 and 2, before the Finnish 3 in its Select Case) by their services.
+        Vismalink = opDKBS
+        Bitterna = opDKFI
     End Enum
     Public Enum PaymentType
         opFull = 0

@@ -55,6 +55,8 @@ namespace OPUS.UI.General
 		NumberT = Number,
 		// The names 007's frm_Tekniker designer pieces pass; likewise General.
 		TextWithoutNumber = General, FTcur = General,
+		// The names 007's frmAutoRead and frmSpectra designers pass; likewise General.
+		UndefinedNegativ = General, NVarChar = General,
 		// The names 007's setup and survey forms pass (frmTimepriser, CfgSkolekrets, frm_rptTekster, frmdeftrygd,
 		// frmPasientStat, frmUtskriftFakturor, frmOmsetn2, frmOpJour); likewise General.
 		NotSet = General, STRING_TYPE = General, Check = General, All = General, ftCharacter = General, NamedList = General,
@@ -263,7 +265,17 @@ namespace OPUS.UI.General
 		// type) and prints the agreement's calculation with AVTALE_TIMEBEHANDLER, the agreement's profile (Laser), as
 		// modKjOrt.PrintBehAvtale prints the agreement.
 		OpusReportPreview = PrintPreview,
-		AVTALE_TIMEBEHANDLER = Laser
+		AVTALE_TIMEBEHANDLER = Laser,
+		// 007's modGeneral.PrintReport prints the payment reading's report (rptAutoRead) with it: a plain report, the Standard profile.
+		reportFios = Standard,
+		// The names 007's invoice and reminder prints (modFaktura) pass: its invoices, part invoices, reminders and
+		// Iceland's pay slip print on the Invoice profile, its receipts on the Receipt profile, the Swedish collective
+		// invoice on GatheredInvoice; the part invoice asked for (Prompt) previews first, as PromptUserOrPreview; the rest
+		// (the re-report, the setup sheet, the patient sheet of modPrintOuts) are plain reports, the Standard profile.
+		BillPrinterStandardA4 = Invoice, BillPrinterStandardA5 = Receipt, Samlingsrakning = GatheredInvoice,
+		SPurringReport = Invoice, PurrePrint = Invoice, IsPayBill = Invoice, PrintTestRejected = Invoice,
+		PrintOriginalTestRejectedIfAlreadyPrinted = Invoice, VisiblePrinting = Invoice, Prompt = PrintPreview,
+		ReReport = Standard, Setup = Standard, GENERAL = Standard
 	}
 
 	/// <summary>

@@ -715,5 +715,10 @@ namespace OPUS.Global
         // code 33 ("Show patientno and SSN in X-ray settings for Sidexis").
         public enum SettingsField { XRayLinkSettings = 9000 }
         public enum XRayLinkSettings : byte { ShowBoxUniqueIdForSidexis = 33 }
+        // 007's frmAutoReadReports keeps its last choice of reports (approved, disapproved, both) by these names: the computer's
+        // auto reader setting "Type on autoreader" (the registry's ReportSettings/Type) that 070's OpusDBPredef seeds in group
+        // 11000, code 8.
+        public enum settingTypes { BUSINESS_BASE = 11000 }
+        public enum settingIDs : byte { LAST_REPORT_STATE = 8 }
     }
 }

@@ -796,6 +796,9 @@ namespace OPUS.Main
         GeneralControl = None,
         // 007's frmIsTrygdSoknad designer (s7-v) ties its buttons to TrygdeSoknad (the insurance application); no seed or
         // upgrade step registers it: new (a number well clear of the last one).
-        TrygdeSoknad = 1481
+        TrygdeSoknad = 1481,
+        // 007's frmSpectra (the Spectracard terminal dialog, s8-economy) ties its buttons to Faktura: the invoice entity (Invoice)
+        // under its Norwegian name.
+        Faktura = Invoice
     }
 }

@@ -339,7 +339,10 @@ namespace OPUS.Main
         // 007's frmEndreBeh (OPUS_Und, the teaching install) and frmMottaHenvisning (Tannlege, whose dentist button takes
         // the doctor wording, as Dentist gives 032's frmSearch): the same types under other names.
         OPUS_Und = DentEdu,
-        Tannlege = Dentist
+        Tannlege = Dentist,
+        // 007's modFaktura.GenerateReportTextQuery (s8-economy) takes the company's own report texts in Norwegian in this minor
+        // type, the rule rptTilbud keeps for TannlegeOPUS: the same type.
+        OPUSKunde = TannlegeOPUS
     }
 
     [Serializable]

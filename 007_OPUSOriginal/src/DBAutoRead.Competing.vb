@@ -1,7 +1,6 @@
+' Competing copy (s8-economy): 007's older RegisterPayments, MarkInvoiceAsCanceled and MarkInvoiceAsLoss, moved unchanged out of DBAutoRead.vb; 017's Rallavik.AutoReader.DBAutoRead holds the ones frmAutoRead's reading runs (through 017's ReadFile and BAutoReadHeaders.SaveData). Left out of the build (README).
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of DBAutoRead.vb; they wait for the forms/reports frmAutoRead (issues 14, 15); members of left-out code AddToJournal, DBAutoRead, FindCustomerProviderBusiness, FindFirstInvoiceInPaymentTable, FoundInJournalTable, FoundInPaymentTable, GetOCR, GetRecordText, IsCustomerReferenceNumber, OKToMarkAsLoss, PaymentFileSystem, PaymentType, RaiseEventCreateInvoice2, RolledBackRecord, pAterforJournal.
-' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: MarkInvoiceAsCanceled, MarkInvoiceAsLoss: BC30451 'DividePayment' is not declared; RegisterPayments: BC30002 Type 'frmAutoRead' is not defined.
 Imports OPUS.Global
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 

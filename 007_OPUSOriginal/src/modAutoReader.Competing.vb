@@ -1,5 +1,4 @@
-' Left out: members moved unchanged out of modAutoReader.vb; they wait for the forms/reports frmAutoRead, rptAutoRead (issues 14, 15); members of left-out code BAutoReadHeaders, DisplayErrorMessage, FileCreatedDate, FileNo, FileReadDate, GetRemitFileLines, IdentifySection, IdentifySystem, LogEndedAutoReading, LogInfo, PaymentFileSystem, ReadHeaderInfo, ReadRecord, ReadSection, SaveData, System_Renamed, UpdateFileStatus, modAutoReader; what stands nowhere: MakeDate.
-' Re-checked s7-T (with today's forms in): 1 wait, none compiles yet; first errors: ReadFile: BC30002 Type 'frmAutoRead' is not defined.
+' Competing copy (s8-economy): 007's older ReadFile, moved unchanged out of modAutoReader.vb. The payment reader that frmAutoRead runs is 017's Rallavik.AutoReader.modAutoReader.ReadFile (its own ReadFile calls it, with the interest invoices and the info log); this one nothing calls. Left out of the build (README).
 Imports System.IO
 Imports log4net.Config
 Imports log4net

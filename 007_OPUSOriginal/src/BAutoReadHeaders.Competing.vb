@@ -1,7 +1,6 @@
+' Competing copy (s8-economy): 007's older SaveData, moved unchanged out of BAutoReadHeaders.vb; 017's Rallavik.AutoReader.BAutoReadHeaders.SaveData is the one frmAutoRead's reading runs. Left out of the build (README).
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of BAutoReadHeaders.vb; they wait for the forms/reports frmAutoRead (issues 14, 15); members of left-out code AddNewFile, AddNewHeader, AddNewRecord, BAutoReadHeaders, BeginTransaction, CommitTransaction, DBAutoRead, DisplayErrorMessage, FileCreatedDate, FileNo, FileReadDate, GetEnumerator, RegisterPayments, RollBackTransaction, System_Renamed; what stands nowhere: IUnknown.
-' Re-checked s7-T (with today's forms in): 2 wait, none compiles yet; first errors: SaveData: BC30002 Type 'frmAutoRead' is not defined; NewEnumPaymentsToFile: BC30002 Type 'stdole.IUnknown' is not defined.
 
 Partial Class BAutoReadHeaders
 	''' <summary>
@@ -124,9 +123,4 @@ Partial Class BAutoReadHeaders
 		
 	End Function
 
-	Public ReadOnly Property NewEnumPaymentsToFile() As stdole.IUnknown
-		Get
-			NewEnumPaymentsToFile = mColPayments.GetEnumerator
-		End Get
-	End Property
 End Class
