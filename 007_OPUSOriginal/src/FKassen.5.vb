@@ -257,4 +257,277 @@ Partial Friend Class FKassen
 		End Try
 	End Sub
 
+    ''' <summary>
+    ''' Creates the invoice pages, then writes the credit and debit journal rows and links the open
+    ''' lines in one transaction. Printing and the audit record happen only after the commit, so a
+    ''' failed print leaves the booking intact.
+    ''' </summary>
+    Private Sub TVRDebitJournal(ByRef FKArvode As Double, ByRef TVRType As Integer)
+        Dim tmpADOCon As ADODB.Connection = Nothing
+
+        Dim bTvrStartet As Boolean
+        Dim SQLcmd As String, tmpLogg As String
+        Dim lTVRID As Integer
+        Dim lTVRNr As Integer
+        Dim lPID As Integer
+
+        Dim tmpFordeling As String
+        Dim bAdvarsel As Boolean
+        Try
+
+            SQLcmd = ""
+            tmpLogg = ""
+            tmpFordeling = ""
+            ' A TVR number of 0 or less stops the run before anything is written.
+            lTVRNr = FinnNesteTVRNr()
+
+            If lTVRNr > 0 Then
+                lTVRID = TVRSaveData(lTVRNr)
+                If lTVRID > 0 Then
+
+                    If Svensk.SendToFK65(Now(), objPas.PasFDato) Then
+                        lPID = Svensk.FinnTVRPID(-32001)
+                    Else
+                        lPID = Svensk.FinnTVRPID(-32000)
+                    End If
+
+                    ' Only 32001 (part invoice) and 32000 (final invoice) get a text; any other
+                    ' TVRType leaves the Tekst empty.
+                    If TVRType = 32001 Then
+                        tmpLogg = "Debitering Fk, Delräkning nr " & lTVRNr & ", Fördelning Pat=" & P(3).Text
+                    ElseIf TVRType = 32000 Then
+                        tmpLogg = "Debitering Fk, Sluträkning nr " & lTVRNr & ", Fördelning Pat=" & P(3).Text
+                    End If
+
+                    GetFordelningForhojd(tmpFordeling, bAdvarsel)
+
+
+                    tmpADOCon = New ADODB.Connection
+                    tmpADOCon.ConnectionString = AdoCon.ConnectionString
+                    tmpADOCon.Open()
+
+                    bTvrStartet = True
+                    ' The two Journal inserts and the linking of open journal lines share this
+                    ' transaction, so the credit, the debit and the links are committed or rolled
+                    ' back together.
+                    tmpADOCon.BeginTrans()
+
+                    SQLcmd = "INSERT INTO Journal (Kode, Tekst, Fordeling, ForhojdErs, Dato, TVRID, Hon, BID, RID,User_ID, PID, TVR99, Fakturert, Status) values ("
+                    SQLcmd = SQLcmd & TVRType & ", '"
+                    SQLcmd = SQLcmd & modODBC.SQLFix(tmpLogg) & "', '"
+                    SQLcmd = SQLcmd & tmpFordeling & "', "
+                    ' CShort turns True into -1 and False into 0.
+                    SQLcmd = SQLcmd & CShort(bAdvarsel) & ", "
+                    SQLcmd = SQLcmd & sqlDato(Today, False, VB6.Format(Now, "HH:MM:SS")) & ", "
+                    SQLcmd = SQLcmd & lTVRID & ", "
+
+                    ' The credit row on the patient carries the negative fee and Fakturert = 1.
+                    ' Replace turns a decimal comma from the regional format into a SQL decimal
+                    ' point, e.g. 1234,5 becomes -1234.5.
+                    SQLcmd = SQLcmd & Replace(-1.0# * FKArvode, ",", ".") & ", " 'Lagrer beløpet som et kredittbeløp
+
+                    SQLcmd = SQLcmd & pubWID & ", "
+                    SQLcmd = SQLcmd & pubCID & ", "
+                    SQLcmd = SQLcmd & OpusGlobal.Instance().ActiveUser.UserID.ToString() & ","
+                    SQLcmd = SQLcmd & GLBPID & ", "
+                    SQLcmd = SQLcmd & -1 & ", " 'Sett TVR99 = -1 slik at denne posten får orange flagg
+                    SQLcmd = SQLcmd & 1 & ", '" 'Fakturert = 1
+                    SQLcmd = SQLcmd & "U') "
+
+                    tmpADOCon.Execute(SQLcmd)
+
+                    '--- sender debet med netto beløp til første journallinje
+                    tmpLogg = ""
+                    If TVRType = 32001 Then
+                        tmpLogg = "Delräkning nr " & lTVRNr & " från patient " & objPas.PasFNavn & " " & objPas.PasENavn & ", pat.nr. " & objPas.Code1
+                    ElseIf TVRType = 32000 Then
+                        tmpLogg = "Sluträkning nr " & lTVRNr & " från patient " & objPas.PasFNavn & " " & objPas.PasENavn & ", pat.nr. " & objPas.Code1
+                    End If
+
+                    SQLcmd = "INSERT INTO Journal (Kode, Tekst, Fordeling, ForhojdErs, Dato, TVRID, Hon, BID, RID,User_ID, PID, TVR99, Fakturert, Status) values ("
+                    SQLcmd = SQLcmd & TVRType & ", '"
+                    SQLcmd = SQLcmd & modODBC.SQLFix(tmpLogg) & "', '"
+                    SQLcmd = SQLcmd & tmpFordeling & "', "
+                    SQLcmd = SQLcmd & CShort(bAdvarsel) & ", "
+                    SQLcmd = SQLcmd & sqlDato(Today, False, VB6.Format(Now, "HH:MM:SS")) & ", "
+                    SQLcmd = SQLcmd & lTVRID & ", "
+
+                    ' The matching debit row carries the positive fee and Fakturert = 0, so the
+                    ' credit and the debit sum to zero across the two PIDs.
+                    SQLcmd = SQLcmd & Replace(1.0# * FKArvode, ",", ".") & ", " 'Lagrer beløpet  som debet (ikke tilgodehavende)
+
+                    SQLcmd = SQLcmd & pubWID & ", "
+                    SQLcmd = SQLcmd & pubCID & ", "
+                    SQLcmd = SQLcmd & OpusGlobal.Instance().ActiveUser.UserID.ToString() & ","
+                    ' The debit goes to the PID chosen by SendToFK65 above, not to GLBPID, while
+                    ' the credit row stays on GLBPID.
+                    SQLcmd = SQLcmd & lPID & ", " 'Sendt til PID for daglig drift (6400)
+                    SQLcmd = SQLcmd & -1 & ", " 'Sett TVR99 = -1 slik at denne posten får orange flagg
+                    SQLcmd = SQLcmd & 0 & ", '" 'Fakturert = 0
+                    SQLcmd = SQLcmd & "U') "
+
+                    tmpADOCon.Execute(SQLcmd)
+
+                    ' Passing tmpADOCon keeps the TVRID updates inside the open transaction; on
+                    ' AdoCon they would stay even if a later step rolled back.
+                    TVRUpdateJournalRecords(lTVRID, tmpADOCon)
+
+                    tmpADOCon.CommitTrans()
+                    ' Cleared right after the commit, so an exception from Close or from printing
+                    ' does not try to roll back a committed transaction.
+                    bTvrStartet = False
+                    tmpADOCon.Close()
+                    tmpADOCon = Nothing
+
+                    If chkUtskrift.CheckState = System.Windows.Forms.CheckState.Checked Then
+                        '11.02.08 (hvorfor er muspikeren satt på vent av systemet???)
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                        PrintTVR99(GLBPID, lTVRID, pubCID, 0)
+                        '--- 4.12.07 - lagt til utskriftslogg
+                        MainOpus.Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.NoTable, 0, 0, _
+                                                 clsAudit.AuditType.PrintOut, clsAudit.AuditEvent.PrintTVR, _
+                                                 clsAudit.AuditSeverity.Low, "Print TVR", False)
+
+                    End If
+                Else
+                    ' The cursor is reset before each error dialog so the message is not shown
+                    ' with a wait cursor.
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                    UserMessage.ShowError(Me, "TVR kunde ej skapas!")
+                End If
+            Else
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                UserMessage.ShowError(Me, "Kunde inte hitta nästa tvr nummer! TVR har ej skapats")
+            End If
+
+
+        Catch ex As Exception
+            ' Rollback runs only when the transaction was begun; errors before BeginTrans have
+            ' nothing to undo.
+            If bTvrStartet Then
+                tmpADOCon.RollbackTrans()
+                tmpADOCon.Close()
+                tmpADOCon = Nothing
+            End If
+            Call ErrMod.VisErr(Me, ex, "FKassen.TVRDebitJournal")
+        End Try
+    End Sub
+
+	Public Sub cmdDebiter_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDebiter.Click
+		Try
+			Dim strQuestion As String
+			Dim intResult As Boolean
+			Dim bFHPErr As Boolean
+			Dim dblDebitBelopp As Double
+			
+			'Debitering
+			If ID = 0 Then
+				'Ny räkning
+				
+				If Not optTVRType(0).Checked And Not optTVRType(1).Checked Then
+					'UPGRADE_WARNING: Couldn't resolve default property of object cboFordelning.ItemData(cboFordelning.ListIndex). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
+					Dim frm As New frmTVR(Me) With {.intFordelning = GetFordelning()}
+					' The dialog is expected to choose part or final invoice; if neither is
+					' checked afterwards, nothing is saved.
+					frm.ShowDialog()
+					If Not optTVRType(0).Checked And Not optTVRType(1).Checked Then
+						OPUS.UI.General.UserMessage.ShowInformation(Me, "Du måste välja delräkning eller sluträkning")
+						Exit Sub
+					End If
+				End If
+				
+				'Giltig Protetik Debitering över 65
+				If VB6.GetItemData(cboFordelning, cboFordelning.SelectedIndex) = 6 Then 'Protetik
+					If bProtetik65 Then 'Person över 65
+						' -1 means nothing selected; entries 0 and 1 are not case numbers.
+						If cboFHPNo.SelectedIndex = 1 Or cboFHPNo.SelectedIndex = 0 Or cboFHPNo.SelectedIndex = -1 Then
+							bFHPErr = True
+							If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Protetik med fördelning Ä måste förhandsprövas. Du har inte valt ett ärendenummer för förhandsprövning. Vill du fortsätta?") = System.Windows.Forms.DialogResult.No Then
+								Exit Sub
+							End If
+						End If
+					End If
+				End If
+				
+				If bTimeDebit81 Then
+					' A count of 2 means the list holds only its two fixed entries, so this
+					' patient has no prior-approval cases at all.
+					If cboFHPNo.Items.Count = 2 Then
+						bFHPErr = True
+						If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Åtgärd 81 måste förhandsprövas. Det finns inga förhandsprövningar på denna patient. Vill du fortsätta?") = System.Windows.Forms.DialogResult.No Then
+							Exit Sub
+						End If
+					Else
+						If cboFHPNo.SelectedIndex = 1 Or cboFHPNo.SelectedIndex = 0 Or cboFHPNo.SelectedIndex = -1 Then
+							bFHPErr = True
+							If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Åtgärd 81 måste förhandsprövas. Du har inte valt ett ärendenummer för förhandsprövning. Vill du fortsätta?") = System.Windows.Forms.DialogResult.No Then
+								Exit Sub
+							End If
+						End If
+					End If
+				End If
+				' bFHPErr keeps the user from getting a second prior-approval question once a
+				' warning has already been answered.
+				If Not bFHPErr Then
+					' A nonzero prosthetics amount with no case chosen asks again; Yes leaves the
+					' form open so a case can be picked, No goes on to save. Unlike the checks
+					' above, index 1 passes here.
+					If Val(FK2(0).Text) Then
+						If cboFHPNo.SelectedIndex = 0 Or cboFHPNo.SelectedIndex = -1 Then
+							If OPUS.UI.General.UserMessage.ShowQuestion(Me, "Är protetiken förhandsprövad? Vid Ja välj i listan för FHP ärendenummer") = System.Windows.Forms.DialogResult.Yes Then
+								Exit Sub
+							End If
+						End If
+					End If
+				End If
+				
+				'UPGRADE_WARNING: Couldn't resolve default property of object chkUtskrift.CheckState. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
+				If chkUtskrift.CheckState = 1 Then
+					strQuestion = "Vill du spara och skriva ut Tandvårdsräkning?"
+				Else
+					strQuestion = "Vill du spara Tandvårdsräkning?"
+				End If
+				
+				If Not bIkkeVisDialog Then
+					intResult = (OPUS.UI.General.UserMessage.ShowQuestion(Me, strQuestion) = System.Windows.Forms.DialogResult.Yes)
+				End If
+				
+				If intResult Or bIkkeVisDialog Then
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+					' An empty amount becomes 0, which gives ordinary debiting; non-numeric text
+					' makes CDbl throw, the Catch below shows the error and the form stays open.
+					If FK2(4).Text = "" Then
+						dblDebitBelopp = 0
+					Else
+						dblDebitBelopp = CDbl(FK2(4).Text)
+					End If
+					' Option 0 is the part invoice and passes 32001; option 1 is the final invoice
+					' and passes 32000.
+					If optTVRType(0).Checked Then
+						'Kontroll inför debitering av ett tidigare bokfört Summa Fordringar
+						TVRDebitJournal(dblDebitBelopp, 32001)
+					ElseIf optTVRType(1).Checked Then
+						'Debiterar själva tandvårdsräkningen
+						'andring: skicka med dblDebitBelopp. Om det finns ett belopp
+						'använd korrigerad debitering. OM "0" vanlig debitering
+						TVRDebitJournal(dblDebitBelopp, 32000)
+					End If
+				Else '# Kollar knapp vid skriv ut och debitera
+					' Answering No leaves the form open without saving.
+					Exit Sub
+				End If
+				
+			Else
+				'Enstaka Utskrift
+				OPUS.UI.General.UserMessage.ShowError(Me, "Ett fel har uppstått. Endast direktutskrift av tidigare TVR finns tillgänglig.")
+			End If
+			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+			' The form closes after saving and also after the error for an existing invoice.
+			Me.Close()
+		Catch ex As Exception
+			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+			ErrMod.VisErr(Me, ex, "FKassen.cmdDebiter_Click")
+		End Try
+	End Sub
+
 End Class

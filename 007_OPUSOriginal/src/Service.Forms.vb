@@ -3,74 +3,7 @@
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
-    ''' <summary>
-    ''' With abonnemang True, the form is used only to debit. The entry with item data 7 is
-    ''' selected, the debit handler runs, and Nothing is returned. Otherwise the form is returned
-    ''' without being shown.
-    ''' </summary>
-    Function GetSETVRForm(ByVal abonnemang As Boolean) As System.Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.GetSETVRForm
 
-        Dim frmTVR As FKassen
-        Dim i As Integer
-
-        Try
-
-            frmTVR = New FKassen
-            GetSETVRForm = Nothing
-
-            frmTVR.ID = 0
-
-            If abonnemang Then
-                frmTVR.bIkkeVisDialog = True
-                For i = 0 To frmTVR.cboFordelning.Items.Count - 1
-                    ' When no entry has item data 7, the selection stays as the form set it, and
-                    ' the debit still runs.
-                    If VB6.GetItemData(frmTVR.cboFordelning, i) = 7 Then 'Schablon
-                        frmTVR.cboFordelning.SelectedIndex = i
-                        Exit For
-                    End If
-                Next i
-                frmTVR.cmdDebiter_Click(New Object, New System.EventArgs)
-            Else
-                'Ikke abonnemang
-                GetSETVRForm = frmTVR
-            End If
-
-            ' Only the local variable is cleared. A returned form stays referenced through the
-            ' function result.
-            frmTVR = Nothing
-
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
-
-    ''' <summary>
-    ''' Tag marks the frmAbonn mode: "1" here and "0" in GetSESubscriptionForm. IniForm and
-    ''' HentDataBarn run only when the tag held "0".
-    ''' </summary>
-    Function GetChildDentalCareForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetChildDentalCareForm
-        Try
-
-            Dim f As New frmAbonn
-            If f.Tag = "0" Then
-                f.Tag = "1"
-
-                f.IniForm()
-                f.HentDataBarn()
-
-            Else
-                f.Tag = "1"
-            End If
-            Return f
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-
-    End Function
 
     ''' <summary>
     ''' Same as the overload above, but the form is shown modeless and receives the due date first.

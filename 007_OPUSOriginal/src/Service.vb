@@ -935,4 +935,145 @@ ErrorHandler:
             Return Nothing
         End Try
     End Function
+    ''' <summary>
+    ''' Only loadType 3, 4 and 6 have checks, and every other type is allowed. For loadType 3, an
+    ''' OpusLang other than 0 or 1 leaves the result False.
+    ''' </summary>
+    Function OKToOpenBalance(ByVal loadType As Short) As Boolean Implements BusinessLogic.Interfaces.IClassicService.OKToOpenBalance
+        On Error GoTo ErrorHandler
+        Dim CheckOK As Boolean = False
+
+
+        Select Case loadType
+            Case 3 'Ingående saldo
+                Select Case OpusLang
+                    Case 0 'Frisk
+                        CheckOK = True
+                    Case 1
+                        Dim StartOnly As Boolean = False
+                        Dim Reason As Short = 0
+                        If SlutBehOK(StartOnly, Reason) Then
+                            CheckOK = True
+                        Else
+                            UI.General.UserMessage.ShowInformation(LoadResString(2498))
+                        End If
+
+                End Select
+
+            Case 4 'Ingående högkostnadsskydd
+                'Kontrollerar om pasienten är över 65 år
+                If DateDiff("d", Date.Now, DateAdd("YYYY", 65, MakeDate(Year(objPas.PasFDato), "01", "01"))) < 0 Then
+                    ' Answering Yes continues with the opening. Only No stops it.
+                    If Val(MsgBox("Patienten är över 65 år." & vbCrLf & "Vid behandling med fördelning 'Ä' ska alternativet 'Ingående högkostnadsskydd 65+' användas." & vbCrLf & "Vill du fortsätta?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Exclamation)) = MsgBoxResult.No Then
+                        Return False
+                    End If
+                    CheckOK = True
+                Else
+                    CheckOK = True
+                End If
+
+
+            Case 6 'Ingående karensbelopp
+                'Kontrollerar om pasienten är under 65 år
+                If DateDiff("d", Date.Now, DateAdd("YYYY", 65, MakeDate(Year(objPas.PasFDato), "01", "01"))) > 0 Then
+                    If UI.General.UserMessage.ShowWarningQuestion("Patienten är inte 65 år." & vbCrLf & "Vid all behandling ska alternativet 'Ingående karensbelopp' användas." & vbCrLf & "Vill du fortsätta?", MessageBoxDefaultButton.Button2) = DialogResult.No Then
+                        Return False
+                    End If
+                    CheckOK = True
+                Else
+                    CheckOK = True
+                End If
+
+
+            Case Else
+                CheckOK = True
+
+        End Select
+
+        Return CheckOK
+
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+
+
+    End Function
+
+    ''' <summary>
+    ''' Forwards to the auto-reader payment split with the shared auto-read settings. The three
+    ''' trailing arguments are fixed at 0, 0 and False for every call made through this service.
+    ''' </summary>
+    Public Sub DoDividePayment(ByVal recordID As Long, ByVal amount As Double, ByVal code As Long, ByVal triggerRecordID As Long, ByVal invoiceID As Long) Implements BusinessLogic.Interfaces.IClassicService.DoDividePayment
+        Rallavik.AutoReader.modDividePayment.DivideOpusPayment(GetAutoReadSettings(), recordID, amount, code, triggerRecordID, invoiceID, 0, 0, False)
+    End Sub
+
+    ''' <summary>
+    ''' With abonnemang True, the form is used only to debit. The entry with item data 7 is
+    ''' selected, the debit handler runs, and Nothing is returned. Otherwise the form is returned
+    ''' without being shown.
+    ''' </summary>
+    Function GetSETVRForm(ByVal abonnemang As Boolean) As System.Windows.Forms.Form Implements OPUS.BusinessLogic.Interfaces.IClassicService.GetSETVRForm
+
+        Dim frmTVR As FKassen
+        Dim i As Integer
+
+        Try
+
+            frmTVR = New FKassen
+            GetSETVRForm = Nothing
+
+            frmTVR.ID = 0
+
+            If abonnemang Then
+                frmTVR.bIkkeVisDialog = True
+                For i = 0 To frmTVR.cboFordelning.Items.Count - 1
+                    ' When no entry has item data 7, the selection stays as the form set it, and
+                    ' the debit still runs.
+                    If VB6.GetItemData(frmTVR.cboFordelning, i) = 7 Then 'Schablon
+                        frmTVR.cboFordelning.SelectedIndex = i
+                        Exit For
+                    End If
+                Next i
+                frmTVR.cmdDebiter_Click(New Object, New System.EventArgs)
+            Else
+                'Ikke abonnemang
+                GetSETVRForm = frmTVR
+            End If
+
+            ' Only the local variable is cleared. A returned form stays referenced through the
+            ' function result.
+            frmTVR = Nothing
+
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+
+    End Function
+
+    ''' <summary>
+    ''' Tag marks the frmAbonn mode: "1" here and "0" in GetSESubscriptionForm. IniForm and
+    ''' HentDataBarn run only when the tag held "0".
+    ''' </summary>
+    Function GetChildDentalCareForm() As Form Implements BusinessLogic.Interfaces.IClassicService.GetChildDentalCareForm
+        Try
+
+            Dim f As New frmAbonn
+            If f.Tag = "0" Then
+                f.Tag = "1"
+
+                f.IniForm()
+                f.HentDataBarn()
+
+            Else
+                f.Tag = "1"
+            End If
+            Return f
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+
+    End Function
+
 End Class

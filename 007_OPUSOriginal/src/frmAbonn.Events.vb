@@ -296,4 +296,39 @@ Partial Friend Class frmAbonn
         chkSSN.Location = New System.Drawing.Point(490 + dw, 326 + dh)
     End Sub
 
+    ' s8-economy: the children's dental care (Service.GetChildDentalCareForm, the main window's Children's Dental Care menu):
+    ' the subscriptions of the children, the patients Svensk.TVRAldersKategori counts as children (under 22 years in the
+    ' year: born in this year less 21 or later), through the search tab's patient birth-date condition.
+    Public Sub HentDataBarn()
+        chkPas.CheckState = System.Windows.Forms.CheckState.Checked
+        dtmPas0.Value = New Date(Today.Year - 21, 1, 1)
+        dtmPas1.Value = Today
+        FillAbGrid()
+    End Sub
+
+    ' s8-economy: the list of the search tab has the focus when the window is activated, as the sibling windows give their
+    ' main control (BetAvt, CfgSkolekrets).
+    Private Sub frmAbonn_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+        If SSTab.SelectedIndex = 0 Then TDBGridPas.Focus()
+    End Sub
+
+    ' s8-economy: Faktura on the search tab invoices the chosen subscription's patient as the main window's invoicing does
+    ' (Service.OpenInvoice: MainOpus.StartFakturering for the active patient): the patient becomes the active one first.
+    Private Sub cmdFaktur_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFaktur.Click
+        Try
+            Dim id As Integer = SelectedAbID()
+            If id <= 0 Then Exit Sub
+            Dim values As New List(Of Object)
+            values.Add(id)
+            Dim rs As Recordset = OpenCommand("SELECT PID FROM Abonnement WHERE AbID = ?", values)
+            If Not rs.EOF Then
+                OPUS.Global.OpusGlobal.Instance().ChangeActiveCustomer(Nothing, OPUS.Data.Main.ActorType.Patient, CInt(rs.Fields("PID").Value), False, False, False, False)
+                MainOpus.StartFakturering("Fakt1")
+            End If
+            rs.Close()
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "frmAbonn.cmdFaktur_Click")
+        End Try
+    End Sub
+
 End Class

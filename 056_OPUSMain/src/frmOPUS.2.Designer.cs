@@ -651,35 +651,42 @@ namespace OPUS.Main
             this.mnuReadFile.Name = "mnuReadFile";
             this.mnuReadFile.Size = new System.Drawing.Size(143, 22);
             this.mnuReadFile.Text = "Read file";
+            this.mnuReadFile.Click += new System.EventHandler(this.mnuReadFile_Click);
             // mnuShowReports
             this.mnuShowReports.Name = "mnuShowReports";
             this.mnuShowReports.Size = new System.Drawing.Size(143, 22);
             this.mnuShowReports.Text = "Show reports";
+            this.mnuShowReports.Click += new System.EventHandler(this.mnuShowReports_Click);
             // mnuCredicare
             this.mnuCredicare.Name = "mnuCredicare";
             this.mnuCredicare.Size = new System.Drawing.Size(143, 22);
             this.mnuCredicare.Text = "Credicare";
             this.mnuCredicare.Visible = false;
+            this.mnuCredicare.Click += new System.EventHandler(this.mnuCredicare_Click);
             // mnuSveaFinans
             this.mnuSveaFinans.Name = "mnuSveaFinans";
             this.mnuSveaFinans.Size = new System.Drawing.Size(143, 22);
             this.mnuSveaFinans.Text = "Svea Finans";
             this.mnuSveaFinans.Visible = false;
+            this.mnuSveaFinans.Click += new System.EventHandler(this.mnuSveaFinans_Click);
             // mnuPayzmart
             this.mnuPayzmart.Name = "mnuPayzmart";
             this.mnuPayzmart.Size = new System.Drawing.Size(143, 22);
             this.mnuPayzmart.Text = "Payzmart";
             this.mnuPayzmart.Visible = false;
+            this.mnuPayzmart.Click += new System.EventHandler(this.mnuPayzmart_Click);
             // mnuPayEx
             this.mnuPayEx.Name = "mnuPayEx";
             this.mnuPayEx.Size = new System.Drawing.Size(143, 22);
             this.mnuPayEx.Text = "PayEx";
             this.mnuPayEx.Visible = false;
+            this.mnuPayEx.Click += new System.EventHandler(this.mnuPayEx_Click);
             // mnuRivr
             this.mnuRivr.Name = "mnuRivr";
             this.mnuRivr.Size = new System.Drawing.Size(143, 22);
             this.mnuRivr.Text = "Rivr";
             this.mnuRivr.Visible = false;
+            this.mnuRivr.Click += new System.EventHandler(this.mnuRivr_Click);
             // toolStripSeparator5
             this.toolStripSeparator5.Name = "toolStripSeparator5";
             this.toolStripSeparator5.Size = new System.Drawing.Size(245, 6);

@@ -645,6 +645,7 @@ namespace OPUS.Main
             mnuChildrensDentalCare.Size = new System.Drawing.Size(238, 22);
             mnuChildrensDentalCare.Text = "Childrens Dental Care";
             mnuChildrensDentalCare.Visible = false;
+            mnuChildrensDentalCare.Click += new System.EventHandler(mnuChildrensDentalCare_Click);
             // 
             // mnuRecieptsInvoices
             // 

@@ -300,12 +300,6 @@ namespace OPUS.Main
             OpenSESubscription();
         }
 
-        // waits for: The name 'OpenChildDentalCare' does not exist in the current context
-        private void mnuChildrensDentalCare_Click(object sender, EventArgs e)
-        {
-            OpenChildDentalCare();
-        }
-
         // waits for: The name 'OpenToolsImportPatPopulationRegister' does not exist in the current context
         private void mnuPopulationRegister_Click(object sender, EventArgs e)
         {

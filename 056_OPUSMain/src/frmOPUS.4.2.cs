@@ -29,6 +29,10 @@ namespace OPUS.Main
         #endregion
         #region mnuChildrensDentalCare_Click
 
+        private void mnuChildrensDentalCare_Click(object sender, EventArgs e)
+        {
+            OpenChildDentalCare();
+        }
 
         #endregion
         #region mnuLakarIntASV6_Click

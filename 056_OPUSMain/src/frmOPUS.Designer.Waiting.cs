@@ -27,20 +27,6 @@ namespace OPUS.Main
             this.menuAccounting.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 657
             this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
-            // line 662
-            this.mnuReadFile.Click += new System.EventHandler(this.mnuReadFile_Click);
-            // line 667
-            this.mnuShowReports.Click += new System.EventHandler(this.mnuShowReports_Click);
-            // line 673
-            this.mnuCredicare.Click += new System.EventHandler(this.mnuCredicare_Click);
-            // line 679
-            this.mnuSveaFinans.Click += new System.EventHandler(this.mnuSveaFinans_Click);
-            // line 685
-            this.mnuPayzmart.Click += new System.EventHandler(this.mnuPayzmart_Click);
-            // line 691
-            this.mnuPayEx.Click += new System.EventHandler(this.mnuPayEx_Click);
-            // line 697
-            this.mnuRivr.Click += new System.EventHandler(this.mnuRivr_Click);
             // line 723
             this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // line 728
@@ -208,8 +194,6 @@ namespace OPUS.Main
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // line 696
             mnuSubscription.Click += new System.EventHandler(mnuSubscription_Click);
-            // line 704
-            mnuChildrensDentalCare.Click += new System.EventHandler(mnuChildrensDentalCare_Click);
             // line 718
             mnuRefEpi.Click += new System.EventHandler(mnuRefEpi_Click);
             // line 739

@@ -176,47 +176,12 @@ namespace OPUS.Main
             OpenEmptyHealth();
         }
 
-        // waits for: The name 'OpenAutoReaderReadFile' does not exist in the current context
-        private void mnuReadFile_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile();
-        }
 
-        // waits for: The name 'OpenAutoReaderReports' does not exist in the current context
-        private void mnuShowReports_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReports();
-        }
 
-        // waits for: 'AutoReadEnum' does not contain a definition for 'Credicare'
-        private void mnuCredicare_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.Credicare);
-        }
 
-        // waits for: 'AutoReadEnum' does not contain a definition for 'SveaFinans'
-        private void mnuSveaFinans_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.SveaFinans);
-        }
 
-        // waits for: 'AutoReadEnum' does not contain a definition for 'PayZmart'
-        private void mnuPayzmart_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.PayZmart);
-        }
 
-        // waits for: 'AutoReadEnum' does not contain a definition for 'PayEx'
-        private void mnuPayEx_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.PayEx);
-        }
 
-        // waits for: 'AutoReadEnum' does not contain a definition for 'Rivr'
-        private void mnuRivr_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenAutoReaderReadFile(AutoReadEnum.Rivr);
-        }
 
         // waits for: The name 'OpenSetupWorkstationPaymentTerminal' does not exist in the current context
         private void mnuPaymentTerminal_Click(System.Object sender, System.EventArgs e)

@@ -792,5 +792,40 @@ namespace OPUS.Main
         {
             OpenGetBatchBookings();
         }
+
+        private void mnuReadFile_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile();
+        }
+
+        private void mnuShowReports_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReports();
+        }
+
+        private void mnuCredicare_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.Credicare);
+        }
+
+        private void mnuSveaFinans_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.SveaFinans);
+        }
+
+        private void mnuPayzmart_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.PayZmart);
+        }
+
+        private void mnuPayEx_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.PayEx);
+        }
+
+        private void mnuRivr_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenAutoReaderReadFile(AutoReadEnum.Rivr);
+        }
     }
 }

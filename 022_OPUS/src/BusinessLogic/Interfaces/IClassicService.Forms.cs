@@ -7,12 +7,9 @@ namespace OPUS.BusinessLogic.Interfaces
 {
     public partial interface IClassicService
     {
-        void DoDividePayment(long recordID, double amount, long code, long triggerRecordID, long invoiceID);
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
-        bool OKToOpenBalance(short loadType);
-        System.Windows.Forms.Form GetChildDentalCareForm();
         void PrintIA050612();
         void PrintIA050620();
         void PrintIA050614();
@@ -21,7 +18,6 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA050622();
         void PrintIA050622_09();
         void PrintIA050622_10();
-        System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
         void ExportDG();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
         System.Windows.Forms.Form GetGalbemexLinkAppRec();

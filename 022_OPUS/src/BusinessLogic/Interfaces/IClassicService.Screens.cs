@@ -77,5 +77,10 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         System.Windows.Forms.Form GetHELFOLinkSettings();
         System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
+        // s8-economy: back with Service's DoDividePayment, OKToOpenBalance, GetChildDentalCareForm and GetSETVRForm.
+        void DoDividePayment(long recordID, double amount, long code, long triggerRecordID, long invoiceID);
+        bool OKToOpenBalance(short loadType);
+        System.Windows.Forms.Form GetChildDentalCareForm();
+        System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
     }
 }

@@ -1,0 +1,60 @@
+// Written from their callers: OpenAutoReaderReadFile and OpenAutoReaderReports stand nowhere. The Accounting menu's
+// Automatic entry of payments items (frmOpus.5.2.cs: Read file without a kind, Credicare, Svea Finans, Payzmart, PayEx,
+// Rivr) and the Elderix functions of the other versions' timers ("ReadFile", the reports) call them with the kind of reading
+// (AutoReadEnum; None reads a file from disk); they hand on to 007's auto reader, clsUOAutoReader.AutoRead2, which opens
+// the payment reading window frmAutoRead for that kind, and OpenReports2, which opens the read files' reports
+// (frmAutoReadReports).
+using System;
+using System.Windows.Forms;
+using OPUS.BusinessLogic.Enums;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS
+    {
+        private void OpenAutoReaderReadFile(AutoReadEnum autoReadType = AutoReadEnum.None)
+        {
+            try
+            {
+                this.Refresh();
+                new OPUS.Original.clsUOAutoReader().AutoRead2(autoReadType);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenAutoReaderReports()
+        {
+            try
+            {
+                this.Refresh();
+                new OPUS.Original.clsUOAutoReader().OpenReports2();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenChildDentalCare()
+        {
+            try
+            {
+                Refresh();
+
+                Form frm = ClassicServiceObject.GetChildDentalCareForm();
+
+                if (frm != null)
+                {
+                    OpenForm(frm, true, false, true, false);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+    }
+}
