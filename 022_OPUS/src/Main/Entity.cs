@@ -801,6 +801,9 @@ namespace OPUS.Main
         // the journal's price and price list entities and the manual discount.
         FTreatment_EditPrice = Journal_Price,
         fTreatment_EditPrisliste = Journal_PriceList,
-        fTreatment_EditDiscount = Economy_ManualDiscount
+        fTreatment_EditDiscount = Economy_ManualDiscount,
+        // 007's frmSpectra (the Spectracard terminal dialog, s8-economy) ties its buttons to Faktura: the invoice entity (Invoice)
+        // under its Norwegian name.
+        Faktura = Invoice
     }
 }
