@@ -60,6 +60,31 @@ namespace OPUS.UI.Main
             lstGroups.DisplayMember = "DisplayedName";
         }
 
+        /// <summary>
+        /// The choice of groups for a selection (056's archive list, 055's appointment statistics): every patient group
+        /// (070's SelectActorGroups for no actor), ticked where the caller's list holds it. On OK the list holds the
+        /// groups ticked anew and itemsToRemove the ids unticked.
+        /// </summary>
+        public frmActorGroup(ref List<CboItemOpus> itemsToAdd, ref List<int> itemsToRemove)
+            : this(SelectionGroups(itemsToAdd), ref itemsToAdd, ref itemsToRemove)
+        {
+        }
+
+        private static DataSet SelectionGroups(List<CboItemOpus> selected)
+        {
+            DataSet ds = OPUS.Global.OpusGlobal.Instance().MainWebService.GetActorGroups(0);
+            if (!ds.Tables.Contains("lnkActorGroup"))
+                ds.Tables.Add("lnkActorGroup").Columns.Add("ActorGroupID", typeof(int));
+            ds.Tables["lnkActorGroup"].Rows.Clear();
+            foreach (CboItemOpus item in selected)
+            {
+                DataRow link = ds.Tables["lnkActorGroup"].NewRow();
+                link["ActorGroupID"] = item.ID;
+                ds.Tables["lnkActorGroup"].Rows.Add(link);
+            }
+            return ds;
+        }
+
         private void cmdOk_Click(object sender, EventArgs e)
         {
             _itemsToAdd.Clear();

@@ -8,6 +8,8 @@ using OPUS.Global;
 using System.Xml.Serialization;
 using OPUS.UI.General;
 using Infragistics.Win.UltraWinGrid;
+using OpusEnums = OPUS.Main;
+using OPUSEnums = OPUS.Main;
 
 namespace OPUS.Main
 {

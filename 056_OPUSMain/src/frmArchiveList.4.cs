@@ -361,7 +361,7 @@ namespace OPUS.Main {
                                                                                        0, 0, minutes, text, resource, false, drBookingModel));
                                 }
                                 // Marks the booking as coming from the recall list.
-                                booking.ChangeOrigin = TimeSlot.ChangeRequester.RecallLP;
+                                booking.ChangeOrigin = TimeSlot.ChangeRequester.ArchiveList;
 
                                 // For patients with SMS set, the booking's SMS setting is forced
                                 // to Aldri.
@@ -547,7 +547,7 @@ namespace OPUS.Main {
                                     Properties.Resources.frmArchiveList_msgSelectedPatients_Text + "\n" + chkReg.Text + " " +
                                     dtmRegFrom.Value.ToShortDateString() + " - " + dtmRegTo.Value.ToShortDateString();
 
-                    frmChangeProvider frm = new frmChangeProvider(actorList, header, frmChangeProvider.eChangeProviderType.PatientProvider);
+                    frmChangeProvider frm = new frmChangeProvider(actorList, header, frmChangeProvider.eChangeProviderType.Registered);
                     DialogResult result = frm.ShowDialog();
 
                     for (int i = 0; i < changedRows.Count; i++) {
@@ -597,7 +597,7 @@ namespace OPUS.Main {
                                     ((CboItemOpus)cboRecallProvider.SelectedItem).DisplayedName + " " +
                                     dtmRecallProvFrom.Value.ToShortDateString() + " - " + dtmRecallProvTo.Value.ToShortDateString();
 
-                    frmChangeProvider frm = new frmChangeProvider(recallGUIDs, header, frmChangeProvider.eChangeProviderType.RecallProvider);
+                    frmChangeProvider frm = new frmChangeProvider(recallGUIDs, header, frmChangeProvider.eChangeProviderType.Recall);
                     DialogResult result = frm.ShowDialog();
 
                     for (int i = 0; i < changedRows.Count; i++) {

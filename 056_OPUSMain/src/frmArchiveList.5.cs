@@ -119,7 +119,7 @@ namespace OPUS.Main
 
                     // Address protection takes precedence over every other EmployeeNo colouring,
                     // since the other checks sit in the else branch.
-                    if (AddressProtection.HasAddressProtection(OpusConvertDBNull.NullToByte(e.Row.Cells["AddressProtection"].Value)) == true)
+                    if (OPUS.BusinessLogic.Helpers.AddressProtection.HasAddressProtection(OpusConvertDBNull.NullToByte(e.Row.Cells["AddressProtection"].Value)) == true)
                     {
                         // Blirre på person med addressesperre
                         e.Row.Cells["EmployeeNo"].Appearance = ((UltraGrid)sender).DisplayLayout.Appearances["AddressProtection"];
@@ -243,7 +243,8 @@ namespace OPUS.Main
                     int intDT4F = 0, intFT4F = 0;
                     int intDTY = 0, intMTY = 0, intFTY = 0;
                     int intDT2P = 0, intMT2P = 0, intFT2P = 0, intST2P = 0;
-                    short intOI = 0, intValue = 0;
+                    short intValue = 0;
+                    int intOI = 0;
                     int intTSM = 0, intTRik = 0;
                     int intDT2PUs = 0, intDTYUs = 0;
 
@@ -323,7 +324,7 @@ namespace OPUS.Main
                 // Nothing happens when there is no search result or it has no patient rows.
                 if (_dsSearchResult != null && _dsSearchResult.Tables["Patient"].Rows.Count > 0)
                 {
-                    OPUS.UI.Main.frmSendMail frm = new OPUS.UI.Main.frmSendMail(ref _dsSearchResult, "Patient", "Email");
+                    OPUS.UI.Main.frmSendMail frm = new OPUS.UI.Main.frmSendMail(ref _dsSearchResult, "Patient", "Email", 0);
                     frm.ShowDialog(); // show modal window
                 } // end if
             } // end try

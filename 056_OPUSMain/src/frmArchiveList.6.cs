@@ -24,6 +24,7 @@ using OPUS.UI.Dental;
 using OPUS.UI.Scheduler;
 using Rallavik.SFM;
 using OPUS.PayTerminals;
+using OpusActors = OPUS.Data.Main.ActorType;
 
 namespace OPUS.Main
 {
@@ -88,29 +89,6 @@ namespace OPUS.Main
             return dtTemp;
         }
         
-        private void mnuRecallReminder_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                // Nothing to remind when no search has run yet or the result set holds no tables.
-                if (_dsSearchResult == null) return;
-                if (_dsSearchResult.Tables.Count <= 0) return;
-
-                // The question shows the patient count, so the user confirms how many reminders
-                // will be printed before any are sent.
-                if (UserMessage.ShowQuestion(string.Format("{0} {1} {2}\n{3}", OPUS.Main.Properties.Resources.frmArchiveList_msgSendRecallReminder,
-                    _dsSearchResult.Tables["Patient"].Rows.Count.ToString(), OPUS.Main.Properties.Resources.frmArchiveList_msgSendRecallReminder2, OPUS.Main.Properties.Resources.frmArchiveList_msgSendRecallReminder3)) == DialogResult.Yes)
-                {
-                    UIScheduler uiScheduler = new UIScheduler(_rectangleClient);
-                    uiScheduler.printRecallReminder(_dsSearchResult);
-                }
-            }
-            catch (Exception ex)
-            {
-                this.HandleError(ex);
-            }
-        }
-
         /// <summary>
         /// Turns a CPTG selection into a SQL predicate tail, for example ZeroTwo gives " IN (0, 1,
         /// 2)". All and ZeroFour both give the full range 0 to 4.
@@ -567,7 +545,7 @@ namespace OPUS.Main
             bool bShow = false;
             
             // Dental filters need both the Dental module flag and the Dentist actor.
-            if (((int)_appModules & (int)Rallavik.AutoReader.OpusModulesKASTAS.Dental) == (int)Rallavik.AutoReader.OpusModulesKASTAS.Dental && ((CboItemOpus)cboActor.SelectedItem).ID == (int)OpusActors.Dentist)
+            if (((int)_appModules & (int)OpusModulesKASTAS.Dental) == (int)OpusModulesKASTAS.Dental && ((CboItemOpus)cboActor.SelectedItem).ID == (int)OpusActors.Dentist)
             {
                 bShow = true;
             }
@@ -585,7 +563,7 @@ namespace OPUS.Main
             bool bShow = false;
 
             // Ortho filters also need the active employee to be an orthodontist.
-            if (((int)_appModules & (int)Rallavik.AutoReader.OpusModulesKASTAS.Orthodontia) == (int)Rallavik.AutoReader.OpusModulesKASTAS.Orthodontia && ((CboItemOpus)cboActor.SelectedItem).ID == (int)OpusActors.Dentist && ((OPUS.Global.EmployeeHandlerBase)OpusGlobal.Instance().ActiveEmployeeHandler).Orthodontist)
+            if (((int)_appModules & (int)OpusModulesKASTAS.Orthodontia) == (int)OpusModulesKASTAS.Orthodontia && ((CboItemOpus)cboActor.SelectedItem).ID == (int)OpusActors.Dentist && ((OPUS.Global.EmployeeHandlerBase)OpusGlobal.Instance().ActiveEmployeeHandler).Orthodontist)
             {
                 bShow = true;
             }

@@ -45,7 +45,7 @@ namespace OPUS.Main {
             // Planning filters appear only when the dental module flag is set in _appModules and
             // the selected actor has ID 1. cboActor must have a selected CboItemOpus item, or this
             // cast fails.
-            if (((_appModules & OPUS.Data.Main.OpusConstants.AppModuleConstants.DENTALMODULE) == OPUS.Data.Main.OpusConstants.AppModuleConstants.DENTALMODULE) && ((OPUS.UI.General.CboItemOpus)cboActor.SelectedItem).ID == 1) {
+            if (((_appModules & OpusModulesKASTAS.Dental) == OpusModulesKASTAS.Dental) && ((OPUS.UI.General.CboItemOpus)cboActor.SelectedItem).ID == 1) {
                 blnPlanning = true;
             }
 

@@ -1939,7 +1939,6 @@ namespace OPUS.Main
       // 
       this.mnuRecallReminder.Index = 0;
       this.mnuRecallReminder.Text = "Recall reminder";
-      this.mnuRecallReminder.Click += new System.EventHandler(this.mnuRecallReminder_Click);
       // 
       // mnuGeneralPrint
       // 

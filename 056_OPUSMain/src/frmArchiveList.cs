@@ -26,6 +26,7 @@ using log4net;
 
 using Microsoft.VisualBasic;
 using System.Security.Cryptography.X509Certificates;
+using EnumActorType = OPUS.Data.Main.ActorType;
 
 #endregion
 namespace OPUS.Main
@@ -494,10 +495,10 @@ namespace OPUS.Main
         {
             var cmbbox = cboAddressProtection;
             cmbbox.Items.Clear();
-            cmbbox.Items.Add((new CboItemOpus((int)PatientAddressProtection.PatientsCode6and7, Properties.Resources.frmArchiveList_PatientsCode6and7)));
-            cmbbox.Items.Add((new CboItemOpus((int)PatientAddressProtection.PatientsCode7, Properties.Resources.frmArchiveList_PatientsCode7)));
-            cmbbox.Items.Add((new CboItemOpus((int)PatientAddressProtection.PatientsCode6, Properties.Resources.frmArchiveList_PatientsCode6)));
-            cmbbox.Items.Add((new CboItemOpus((int)PatientAddressProtection.AllPatientsInclCode6And7, Properties.Resources.frmArchiveList_AllPatientsInclCode6and7)));
+            cmbbox.Items.Add((new CboItemOpus((int)AddressProtection.PatientsCode6And7, Properties.Resources.frmArchiveList_PatientsCode6and7)));
+            cmbbox.Items.Add((new CboItemOpus((int)AddressProtection.PatientsCode7, Properties.Resources.frmArchiveList_PatientsCode7)));
+            cmbbox.Items.Add((new CboItemOpus((int)AddressProtection.PatientsCode6, Properties.Resources.frmArchiveList_PatientsCode6)));
+            cmbbox.Items.Add((new CboItemOpus((int)AddressProtection.AllPatientInclCode6And7, Properties.Resources.frmArchiveList_AllPatientsInclCode6and7)));
             cmbbox.SelectedIndex = -1;
         }
 

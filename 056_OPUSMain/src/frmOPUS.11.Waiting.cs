@@ -357,12 +357,6 @@ namespace OPUS.Main
             return this.OpenNatRegSearch(e.TypeOfActor, e.ActivateMode, e.ChangeSearch);
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenArchiveList' and no accessible extension method 'OpenArchiveList' accepting a first argument of type 'frmOPUS' could be found
-        private void OpusGlobal_OpenArchiveList(object sender, EventArgs e)
-        {
-            this.OpenArchiveList(false, false);
-        }
-
         // waits for: 'MajorApplicationType' does not contain a definition for 'PasPodc'
         private void SetCustomerStatus()
         {

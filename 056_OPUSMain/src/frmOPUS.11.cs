@@ -640,5 +640,10 @@ namespace OPUS.Main
                 return null;
             }        
         }
+
+        private void OpusGlobal_OpenArchiveList(object sender, EventArgs e)
+        {
+            this.OpenArchiveList(false, false);
+        }
     }
 }

@@ -483,6 +483,7 @@ namespace OPUS.Main
             this.mnuArchiveList.ShortcutKeys = Keys.L | Keys.Control;
             this.mnuArchiveList.Size = new System.Drawing.Size(238, 22);
             this.mnuArchiveList.Text = "Archive listing";
+            this.mnuArchiveList.Click += new System.EventHandler(this.mnuArchiveList_Click);
             // 
             // menuWatchList
             // 
@@ -779,6 +780,7 @@ namespace OPUS.Main
             this.mnuAutomaticRecall.Name = "mnuAutomaticRecall";
             this.mnuAutomaticRecall.Size = new Size(214, 22);
             this.mnuAutomaticRecall.Text = "Automatic Recall";
+            this.mnuAutomaticRecall.Click += new System.EventHandler(this.mnuAutomaticRecall_Click);
             //
             // mnuSendSMS2
             //

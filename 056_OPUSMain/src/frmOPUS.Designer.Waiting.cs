@@ -198,8 +198,6 @@ namespace OPUS.Main
             this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
             // line 529
             menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 537
-            this.mnuArchiveList.Click += new System.EventHandler(this.mnuArchiveList_Click);
             // line 617
             mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
             // line 647
@@ -220,8 +218,6 @@ namespace OPUS.Main
             this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
             // line 836
             this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 843
-            this.mnuAutomaticRecall.Click += new System.EventHandler(this.mnuAutomaticRecall_Click);
             // line 858
             this.mnuWordProcessor.Click += new System.EventHandler(this.mnuWordProcessor_Click);
             // line 873

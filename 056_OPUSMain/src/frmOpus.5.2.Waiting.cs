@@ -86,16 +86,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenArchiveList' does not exist in the current context
-        private void mnuAutomaticRecall_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenArchiveList(true, false);
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenSchedulerSetting' does not exist in the current context
         private void mnuOptAppointmentBook_Click(System.Object sender, System.EventArgs e)
         {

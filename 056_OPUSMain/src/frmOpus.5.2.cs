@@ -792,5 +792,14 @@ namespace OPUS.Main
         {
             OpenGetBatchBookings();
         }
+
+        private void mnuAutomaticRecall_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenArchiveList(true, false);
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
     }
 }

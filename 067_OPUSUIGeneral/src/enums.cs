@@ -263,7 +263,9 @@ namespace OPUS.UI.General
 		// type) and prints the agreement's calculation with AVTALE_TIMEBEHANDLER, the agreement's profile (Laser), as
 		// modKjOrt.PrintBehAvtale prints the agreement.
 		OpusReportPreview = PrintPreview,
-		AVTALE_TIMEBEHANDLER = Laser
+		AVTALE_TIMEBEHANDLER = Laser,
+		// 056's archive list prints its list on A4.
+		ArchiveA4 = List
 	}
 
 	/// <summary>

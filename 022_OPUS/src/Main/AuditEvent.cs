@@ -97,6 +97,10 @@ namespace OPUS.Main
         EpikriseForslagEndret = 104, EpikriseNotatEndret = 105, LòkemedelsforMedicinListaDBLocalDelete = 106, AppointmentScheduled = 107,
         AppointmentCancelled = 108, AppointmentNoCall = 109, AgreementScheduled = 110, AgreementCancelled = 111,
         AgreementNoCall = 112, AddedMedisine = 113, ChangedMedisine = 114, AddedMedisineFromMPF = 115,
-        TreatmentTimeSyncDeactivated = 116, TreatmentTimeSyncActivated = 117
+        TreatmentTimeSyncDeactivated = 116, TreatmentTimeSyncActivated = 117,
+        // new: 056's archive list audits its printed and exported patient lists.
+        PrintList = 118, ExportedPatientList = 119,
+        // new: 056's archive list audits a search for patients with address protection (code 6/7).
+        AddressProtected = 120
     }
 }

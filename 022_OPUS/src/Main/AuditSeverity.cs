@@ -23,6 +23,8 @@ namespace OPUS.Main
         // Written from 056's SfmHelper: LOW is Low.
         LOW = Low,
         // new: 007 Journal's print audits (AuditRegister*Printed) pass no severity.
-        Nothing = 0
+        Nothing = 0,
+        // 056's archive list audits a printed list with this severity: the middle one.
+        ModeratLoggableEvent = Medium
     }
 }

@@ -35,6 +35,9 @@ namespace OPUS.Main
         PatientRecall = 28,
         NotDefined = 29,
         // new: 007 Journal's print audits (AuditRegister*Printed) name no table, as None.
-        Nothing = None
+        Nothing = None,
+        // 056's archive list audits its printed list (the customers) and its exported list (no table) under these names.
+        Main_CustomerActor = Customer,
+        UNDEFINED = NotDefined
     }
 }

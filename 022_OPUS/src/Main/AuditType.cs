@@ -38,6 +38,9 @@ namespace OPUS.Main
         ReadRow = 31,
         PatientAudit = 32,
         // Written from 056's SfmHelper (health-declaration audit record): new.
-        Execute = 33
+        Execute = 33,
+        // 056's archive list: its printed list and its exported list.
+        PrintEvent = Print,
+        SYSTEM = System
     }
 }

@@ -796,6 +796,13 @@ namespace OPUS.Main
         GeneralControl = None,
         // 007's frmIsTrygdSoknad designer (s7-v) ties its buttons to TrygdeSoknad (the insurance application); no seed or
         // upgrade step registers it: new (a number well clear of the last one).
-        TrygdeSoknad = 1481
+        TrygdeSoknad = 1481,
+        // 056's archive list ties its buttons to these: the archive-listing entities 070 OpusDBPredef seeds (automatic
+        // recall, merge addresses, e-mail, SMS); its export as its print and Excel buttons (the archive list).
+        RecallRegistering = BookOrReccall_AutomaticReccall,
+        ArchiveListMergeAddress = Application_MergeAddresses,
+        ArchiveListSendEmail = BookOrRecall_EMail,
+        ArchiveListSendSMS = BookOrRecall_SMS,
+        ArchiveListExport = ArchiveList
     }
 }

@@ -261,7 +261,9 @@ namespace OPUS.Main
         // 007's frmRptTHD shows homes and patient groups in New Zealand with this type; no value in the first commit: new.
         Opus_N = 14,
         // 007's frmTannlanradex (with EconomyType.CapitationWithManualFee); no value in the first commit: new.
-        BookingSoftware = 15
+        BookingSoftware = 15,
+        // 056's archive list shows its "D-letter" menu in this type; no value in the first commit: new.
+        AccountingProgram = 16
     }
 
     [Serializable]
@@ -339,7 +341,10 @@ namespace OPUS.Main
         // 007's frmEndreBeh (OPUS_Und, the teaching install) and frmMottaHenvisning (Tannlege, whose dentist button takes
         // the doctor wording, as Dentist gives 032's frmSearch): the same types under other names.
         OPUS_Und = DentEdu,
-        Tannlege = Dentist
+        Tannlege = Dentist,
+        // 056's archive list shows the queue categories and levels (its query's "university" filter) in these types.
+        KeyPort = University,
+        DentalProgram = University
     }
 
     [Serializable]
@@ -388,7 +393,9 @@ namespace OPUS.Main
         FKSystem = 8,
         StarterSystem = 16,
         TSSystem = 32,
-        ASystem = 64
+        ASystem = 64,
+        // 056's archive list shows its orthodontic filters with this module.
+        Orthodontia = DentalOrtho
     }
 
     public enum OpusWindowType
@@ -590,6 +597,11 @@ namespace OPUS.Main
         // 007's frmRptTHD asks Page1 of Statistics and PasswordConfiguration (its child-2011 and lag-by-clinic tabs): a page's
         // single right, Yes (every bit of the short is taken).
         Page1 = Yes,
+        // 056's archive list: its buttons' entities are seeded (070 OpusDBPredef) as yes-rights, the automatic recall as
+        // own/all.
+        InstallBySite = Yes,
+        InstallByOwn = Own,
+        Install = All,
         // 007's frm_StatusSok (s7-O) shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
         VIEW_DETAILPROTECTEDADDRESS = View_Protected
     }

@@ -123,7 +123,9 @@ namespace OPUS.Main
         SMSonline = Active,
         // 055's SchedulerUI.SalesOfferSms: the SMS test's failing answer ("SMS service not defined or in error state"),
         // which 032's TestSMS gives as Blocked.
-        Error = Blocked
+        Error = Blocked,
+        // 056's archive list enables its SMS button on the test's working answer.
+        OK = Active
     }
 
     /// <summary>
@@ -284,7 +286,10 @@ namespace OPUS.Main
         SecondReminder = Reminder2,
         ThirdReminder = Reminder3,
         NewAppointment = Booking,
-        VoucherReminder = 20
+        VoucherReminder = 20,
+        // 056's archive list: a free-text SMS to the listed patients, and the marketing one (its tag ORs the two).
+        CustomSMS = General,
+        MarketingSMS = MarketingInformation
     }
 
     [Serializable]

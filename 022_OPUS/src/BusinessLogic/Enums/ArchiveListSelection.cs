@@ -10,6 +10,10 @@ namespace OPUS.BusinessLogic.Enums
         SSN = 1,
         Phone = 2,
         Occupation = 4,
-        LastExamBW = 8
+        LastExamBW = 8,
+        // 056's archive list sets the phone, occupation and last-examination columns under these names.
+        TelSSN = Phone,
+        OccSSN = Occupation,
+        LastExam = LastExamBW
     }
 }

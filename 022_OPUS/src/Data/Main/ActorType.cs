@@ -75,6 +75,9 @@ namespace OPUS.Data.Main
         Hygieniker = DentalHygienistCustomer,
         // 007's frmIsTrygdRegning searches the previous dentist and the insurance office under their Norwegian names (new).
         Tannlege = Dentist,
-        Trygdekontor = SocialInsuranceOffice
+        Trygdekontor = SocialInsuranceOffice,
+        // 056's archive list offers the specialist and hygienist customers under these names (EnumActorType).
+        Speciality = SpecialistCustomer,
+        DentalHygienist = DentalHygienistCustomer
     }
 }

@@ -12,6 +12,8 @@ namespace OPUS.Data.Scheduler
         Period = 1,
         Treatment = 2,
         // 055's UIScheduler.AssignBookingModel reads a booking model with its model periods alone: the Period selection.
-        BookingModelWithModelPeriodsOnly = Period
+        BookingModelWithModelPeriodsOnly = Period,
+        // 056's archive list reads a recall's booking model for its description, colour and instructions: the model row alone.
+        DescriptionColorInstructionsEtc = BasicData
     }
 }
