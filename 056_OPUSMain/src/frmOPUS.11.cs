@@ -645,5 +645,89 @@ namespace OPUS.Main
         {
             this.OpenArchiveList(false, false);
         }
+
+        private void SetRecall()
+        {
+            try
+            {
+                // cmdNBRecall is never hidden or cleared here, so when the patient has no recall
+                // the text from the previous patient stays as it was unless the caller resets it.
+                if (_objGlobal.ActiveCustomer.ActorType == ActorType.Patient)
+                {
+                    string strRecall = "";
+                    string strBusinessMark = "";
+
+                    DataSet ds = OpusGlobal.Instance().SchedulerWebService.GetRecallByPatientID(((Patient)_objGlobal.ActiveCustomer).ActorID);
+                    // The data set is expected to contain both a "Recall" and a "RecallSetting"
+                    // table. If either is missing, the exception goes to HandleError and the
+                    // button is left unchanged.
+                    if (ds.Tables["Recall"].Rows.Count != 0)
+                    {
+                        foreach (DataRow drResptRow in ds.Tables["Recall"].Rows)
+                        {
+                            if (strRecall.Length != 0)
+                            {
+                                strRecall = strRecall + "-";
+                            }
+
+                            if (drResptRow["Employee_ID"] == DBNull.Value)
+                            {
+                                strBusinessMark = " - /";
+                            }
+                            else
+                            {
+                                strBusinessMark = OpusGlobal.Instance().DSControlFiller.GetEmployeeNoByActorID((int)drResptRow["Employee_ID"]);
+                                strBusinessMark = strBusinessMark + "/";
+                            }
+                            // Each recall becomes "R" + employee number (or " - " when no employee
+                            // is set) + "/" + month and two-digit year. For example, employee 12
+                            // with the next recall in March 2025 gives "R12/03.25", and several
+                            // recalls are joined with "-".
+                            strRecall = strRecall + "R" + strBusinessMark + (((DateTime)drResptRow["NextRecall"]).ToString("MM.yy"));
+                        }
+                    }
+
+                    if (ds.Tables["RecallSetting"].Rows.Count != 0)
+                    {
+                        // Only the first RecallSetting row is read. When SelfCaller is set, the
+                        // self-caller caption is put in front of the recall list.
+                        if ((bool)ds.Tables["RecallSetting"].Rows[0]["SelfCaller"])
+                        {
+                            strRecall = Properties.Resources.frmArchiveList_chkPatientCall_Text + " " + strRecall;
+                        }
+                    }
+
+                    if (strRecall.Length != 0)
+                    {
+                        this.cmdNBRecall.Text = strRecall;
+                        this.cmdNBRecall.Visible = true;
+                    }
+                }
+            }
+            catch (Exception e)
+            {
+                this.HandleError(e);
+            }        
+        }
+
+        private void OpusGlobal_PatientRecallRefreshed(object sender, System.EventArgs e)
+        {
+            SetRecall();
+        }
+
+        private DialogResult OpusGlobal_OpenTVR2008(object sender, OpusTVR2008EventArgs e)
+        {
+            try
+            {
+                return this.OpenTVR2008(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                // An error is reported as Cancel, so callers go the same way as when the user
+                // cancels.
+                return DialogResult.Cancel;
+            }
+        }
     }
 }

@@ -58,6 +58,7 @@ namespace OPUS.Main
             mnuSkjemaTandbhdl14.Name = "mnuSkjemaTandbhdl14";
             mnuSkjemaTandbhdl14.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl14.Text = "Skjema for tannbehandling IA 05-06.20 (2014)";
+            mnuSkjemaTandbhdl14.Click += new System.EventHandler(this.mnuSkjemaTandbhdl14_Click);
             // 
             // mnuSkjemaTandbhdl15
             // 
@@ -639,6 +640,7 @@ namespace OPUS.Main
             mnuSubscription.Size = new System.Drawing.Size(238, 22);
             mnuSubscription.Text = "Subscription";
             mnuSubscription.Visible = false;
+            mnuSubscription.Click += new System.EventHandler(mnuSubscription_Click);
             // 
             // mnuChildrensDentalCare
             // 

@@ -294,12 +294,6 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'OpenSESubscription' does not exist in the current context
-        private void mnuSubscription_Click(object sender, EventArgs e)
-        {
-            OpenSESubscription();
-        }
-
         // waits for: The name 'OpenChildDentalCare' does not exist in the current context
         private void mnuChildrensDentalCare_Click(object sender, EventArgs e)
         {

@@ -933,6 +933,11 @@ namespace OPUS.Main
         {
             OpenPeriodontal(true);
         }
+
+        private void mnuSubscription_Click(object sender, EventArgs e)
+        {
+            OpenSESubscription();
+        }
     }
 
 }

@@ -27,6 +27,7 @@ namespace OPUS.Main
             this._cmdInvoice.Size = new System.Drawing.Size(50, 24);
             this._cmdInvoice.TabIndex = 27;
             this._cmdInvoice.Text = "Invoice";
+            this._cmdInvoice.Click += new System.EventHandler(this._cmdInvoice_Click);
             // 
             // _cmdEconomy
             // 

@@ -609,19 +609,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema14'
-        private void mnuSkjemaTandbhdl14_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                Original.Norsk.SkrivNoTrygdSkjema14(0, true, false);
-            }
-            catch (Exception ex)
-            {
-                UI.General.UserMessage.ShowError(this, ex.ToString());
-            }
-        }
-
         // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema15'
         private void mnuSkjemaTandbhdl15_Click(object sender, EventArgs e)
         {

@@ -397,5 +397,17 @@ namespace OPUS.Main
         {
             OpenClaimFK_FK65Plus_Patient();
         }
+
+        private void mnuSkjemaTandbhdl14_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoTrygdSkjema14(0, true, false);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
     }
 }

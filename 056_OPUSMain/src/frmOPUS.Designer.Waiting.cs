@@ -108,8 +108,6 @@ namespace OPUS.Main
             mnuSkjemaTandbhdl09.Click += new System.EventHandler(mnuSkjemaTandbhdl09_Click);
             // line 60
             mnuSkjemaTandbhdl13.Click += new System.EventHandler(mnuSkjemaTandbhdl13_Click);
-            // line 67
-            mnuSkjemaTandbhdl14.Click += new System.EventHandler(this.mnuSkjemaTandbhdl14_Click);
             // line 74
             mnuSkjemaTandbhdl15.Click += new System.EventHandler(mnuSkjemaTandbhdl15_Click);
             // line 81
@@ -204,8 +202,6 @@ namespace OPUS.Main
             mnuSNOMED.Click += new System.EventHandler(this.mnuSNOMED_Click);
             // line 661
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
-            // line 696
-            mnuSubscription.Click += new System.EventHandler(mnuSubscription_Click);
             // line 704
             mnuChildrensDentalCare.Click += new System.EventHandler(mnuChildrensDentalCare_Click);
             // line 718
@@ -299,8 +295,6 @@ namespace OPUS.Main
         {
             // line 13
             this._cmdCash.Click += new System.EventHandler(this._cmdCash_Click);
-            // line 31
-            this._cmdInvoice.Click += new System.EventHandler(this._cmdInvoice_Click);
             // line 49
             this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
             // line 50

@@ -328,27 +328,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetSESubscriptionForm' and no accessible extension method 'GetSESubscriptionForm' accepting a first argument of type 'Service' could be found
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuDentalCareSubs</c> control.
-        /// </summary>
-        private void OpenSESubscription()
-        {
-            try
-            {
-                this.Refresh();
-                Form newForm = ClassicServiceObject.GetSESubscriptionForm();
-                if (newForm != null)
-                {
-                    this.OpenForm(newForm, false, false, true);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'Service' does not contain a definition for 'GetChildDentalCareForm' and no accessible extension method 'GetChildDentalCareForm' accepting a first argument of type 'Service' could be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuChildDentalCare</c> control.
@@ -599,35 +578,6 @@ namespace OPUS.Main
                 // Null means validation could not run. Callers must not read it as a validation
                 // result.
                 return null;
-            }
-        }
-
-        // waits for: 'UISeTVR2008' does not contain a definition for 'OpenTVR2008' and no accessible extension method 'OpenTVR2008' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Load a TVR.
-        /// </summary>
-        private DialogResult OpenTVR2008(object sender, OpusTVR2008EventArgs e)
-        {
-            try
-            {
-                UISeTVR2008 ui = new UISeTVR2008();
-                // A positive SeClaimMessageID opens the claim by message. Zero or a negative value
-                // opens it from JIDList instead.
-                if (e.SeClaimMessageID > 0)
-                {
-                    return ui.OpenTVR2008(e.SeClaimMessageID, e.PatientHandler, e.ClaimMode);
-                }
-                else
-                {
-                    return ui.OpenTVR2008(e.JIDList, e.PatientHandler, e.ClaimMode);
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-                // Any error is reported and returns Cancel, so callers never see OK after a
-                // failure.
-                return DialogResult.Cancel;
             }
         }
 

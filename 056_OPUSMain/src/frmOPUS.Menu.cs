@@ -779,6 +779,54 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuDentalCareSubs</c> control.
+        /// </summary>
+        private void OpenSESubscription()
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetSESubscriptionForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Load a TVR.
+        /// </summary>
+        private DialogResult OpenTVR2008(object sender, OpusTVR2008EventArgs e)
+        {
+            try
+            {
+                UISeTVR2008 ui = new UISeTVR2008();
+                // A positive SeClaimMessageID opens the claim by message. Zero or a negative value
+                // opens it from JIDList instead.
+                if (e.SeClaimMessageID > 0)
+                {
+                    return ui.OpenTVR2008(e.SeClaimMessageID, e.PatientHandler, e.ClaimMode);
+                }
+                else
+                {
+                    return ui.OpenTVR2008(e.JIDList, e.PatientHandler, e.ClaimMode);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+                // Any error is reported and returns Cancel, so callers never see OK after a
+                // failure.
+                return DialogResult.Cancel;
+            }
+        }
     }
     #endregion frmOPUS
 }
