@@ -504,11 +504,13 @@ namespace OPUS.Main
             this.mnuHealthDeclaration1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.H | System.Windows.Forms.Keys.Control)));
             this.mnuHealthDeclaration1.Size = new System.Drawing.Size(216, 22);
             this.mnuHealthDeclaration1.Text = "Health Declaration";
+            this.mnuHealthDeclaration1.Click += new System.EventHandler(this.mnuHealthDeclaration1_Click);
             // mnuDentalRecord1
             this.mnuDentalRecord1.Name = "mnuDentalRecord1";
             this.mnuDentalRecord1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.J | System.Windows.Forms.Keys.Control)));
             this.mnuDentalRecord1.Size = new System.Drawing.Size(216, 22);
             this.mnuDentalRecord1.Text = "Dental Record";
+            this.mnuDentalRecord1.Click += new System.EventHandler(this.mnuDentalRecord1_Click);
             // mnuAppointmentBook1
             this.mnuAppointmentBook1.Name = "mnuAppointmentBook1";
             this.mnuAppointmentBook1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.T | System.Windows.Forms.Keys.Control)));
@@ -567,6 +569,7 @@ namespace OPUS.Main
             this.mnuToday.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.D | System.Windows.Forms.Keys.Control)));
             this.mnuToday.Size = new System.Drawing.Size(202, 22);
             this.mnuToday.Text = "Today\'s patients";
+            this.mnuToday.Click += new System.EventHandler(this.mnuToday_Click);
             // menuAccounting
             this.menuAccounting.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuCashCardPayment,
@@ -804,11 +807,13 @@ namespace OPUS.Main
             this.mnuFKRecord.Size = new System.Drawing.Size(248, 22);
             this.mnuFKRecord.Text = "\'FK\' Record";
             this.mnuFKRecord.Visible = false;
+            this.mnuFKRecord.Click += new System.EventHandler(this.mnuFKRecord_Click);
             // mnuFKRecord65
             this.mnuFKRecord65.Name = "mnuFKRecord65";
             this.mnuFKRecord65.Size = new System.Drawing.Size(248, 22);
             this.mnuFKRecord65.Text = "\'FK\' Record 65+";
             this.mnuFKRecord65.Visible = false;
+            this.mnuFKRecord65.Click += new System.EventHandler(this.mnuFKRecord65_Click);
             // mnuDentalCareContract2008list
             this.mnuDentalCareContract2008list.Name = "mnuDentalCareContract2008list";
             this.mnuDentalCareContract2008list.Size = new System.Drawing.Size(248, 22);
@@ -924,6 +929,7 @@ namespace OPUS.Main
             this.mnuCostEstimate.Name = "mnuCostEstimate";
             this.mnuCostEstimate.Size = new System.Drawing.Size(215, 22);
             this.mnuCostEstimate.Text = "Cost Estimate";
+            this.mnuCostEstimate.Click += new System.EventHandler(this.mnuCostEstimate_Click);
             // mnuDentalRecord2
             this.mnuDentalRecord2.Name = "mnuDentalRecord2";
             this.mnuDentalRecord2.Size = new System.Drawing.Size(215, 22);

@@ -239,6 +239,7 @@ namespace OPUS.Main
             mnuEmptyHealthDeclaration.Name = "mnuEmptyHealthDeclaration";
             mnuEmptyHealthDeclaration.Size = new System.Drawing.Size(215, 22);
             mnuEmptyHealthDeclaration.Text = "Empty Health Declaration";
+            mnuEmptyHealthDeclaration.Click += new System.EventHandler(mnuEmptyHealthDeclaration_Click);
 
             //
             // mnuPrintoutLabels:
@@ -434,6 +435,7 @@ namespace OPUS.Main
             this.mnuNotes.Name = "mnuNotes";
             this.mnuNotes.Size = new System.Drawing.Size(218, 22);
             this.mnuNotes.Text = "Notes";
+            this.mnuNotes.Click += new System.EventHandler(this.mnuNotes_Click);
             //
             // mnuHealthDeclaration2
             //
@@ -593,6 +595,7 @@ namespace OPUS.Main
             mnuSNOMED.Size = new System.Drawing.Size(238, 22);
             mnuSNOMED.Text = "SNOMED";
             mnuSNOMED.Visible = false;
+            mnuSNOMED.Click += new System.EventHandler(this.mnuSNOMED_Click);
             //
             // mnuAppointmentStatistics
             //
@@ -661,6 +664,7 @@ namespace OPUS.Main
             mnuRefEpi.Name = "mnuRefEpi";
             mnuRefEpi.Size = new System.Drawing.Size(238, 22);
             mnuRefEpi.Text = "Referrals/Epicrises";
+            mnuRefEpi.Click += new System.EventHandler(mnuRefEpi_Click);
             // 
             // mnuTannlegevakt
             // 
@@ -830,6 +834,7 @@ namespace OPUS.Main
             this.mnuDigitalImaging.Name = "mnuDigitalImaging";
             this.mnuDigitalImaging.Size = new Size(214, 22);
             this.mnuDigitalImaging.Text = "Digital I&maging";
+            this.mnuDigitalImaging.Click += new System.EventHandler(mnuDigitalImaging_Click);
             //
             // mnuCtakt
             //
@@ -853,6 +858,7 @@ namespace OPUS.Main
             this.mnuDentiGroup2.Size = new Size(214, 22);
             this.mnuDentiGroup2.Text = "DentiGro&up";
             this.mnuDentiGroup2.Visible = false;
+            this.mnuDentiGroup2.Click += new System.EventHandler(mnuDentiGroup2_Click);
             //
             // mnuAnnouncement
             //
@@ -1014,6 +1020,7 @@ namespace OPUS.Main
             this.mnuPreblock.Name = "mnuPreblock";
             this.mnuPreblock.Size = new Size(251, 22);
             this.mnuPreblock.Text = "Preblock";
+            this.mnuPreblock.Click += new System.EventHandler(mnuPreblock_Click);
             //
             // mnuPredefinedBookings
             //

@@ -27,12 +27,6 @@ namespace OPUS.Main
             OpenSetupEmpDentalRecord();
         }
 
-        // waits for: The name 'OpenPatientNotepad' does not exist in the current context
-        private void mnuNotes_Click(object sender, EventArgs e)
-        {
-            OpenPatientNotepad();
-        }
-
         // waits for: The type or namespace name 'NavEgenandelHandler' could not be found
         /// <summary>
         /// Checks the active patient's co-payment status. The button is disabled while the request
@@ -230,66 +224,6 @@ namespace OPUS.Main
             EprescriptionClose();
         }
 
-        // waits for: 'ElderixJournalFunction' does not contain a definition for 'View'
-        /// <summary>
-        /// Opens the dental record of the customer with the given customer number.
-        /// </summary>
-        private void OpenFKRecord(int customerNo)
-        {
-            OpusGlobal objGlobal = OpusGlobal.Instance();
-            DataSet dtCustAll = objGlobal.MainWebService.GetCustomerByCustomerNo(customerNo);
-
-            if (dtCustAll.Tables["Customer"].Rows.Count != 0)
-            {
-                // Only the first returned row is used.
-                DataRow patrow = dtCustAll.Tables["Customer"].Rows[0];
-                int iOldActorID = objGlobal.ActiveCustomer.ActorID;
-                int iNewActorID = (int)patrow["ActorID"];
-
-                if (iNewActorID != iOldActorID)
-                    objGlobal.ChangeActiveCustomer(this, ActorType.Customer65Plus, iNewActorID, false, false, false, false);
-
-                Original.Journal objJournal = (Original.Journal)GetOpenedForm(typeof(Original.Journal));
-                if (objJournal == null)
-                {
-                    this.OpenDentalRecord(false, BusinessLogic.Enums.ElderixJournalFunction.View, -1, new Guid(), -1);
-                }
-                else
-                {
-                    objJournal.BringToFront();
-                }
-            }
-        }
-
-        // waits for: The name 'OpenHealth' does not exist in the current context
-        private void mnuHealthDeclaration1_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenHealth();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-                // Besides HandleError, the message and stack trace are also shown directly to the
-                // user.
-                UserMessage.ShowError(exc.Message + "\n" + exc.StackTrace);
-            }
-        }
-
-        // waits for: 'ElderixJournalFunction' does not contain a definition for 'View'
-        private void mnuDentalRecord1_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenDentalRecord(false, BusinessLogic.Enums.ElderixJournalFunction.View, -1, new Guid(), -1);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
 
 
 
@@ -324,32 +258,6 @@ namespace OPUS.Main
         private void mnuPatientWaitingList_Click(object sender, EventArgs e)
         {
             OpenWaitingList(false);
-        }
-
-        // waits for: The name 'OpenFKRecord' does not exist in the current context
-        private void mnuFKRecord_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenFKRecord(-32000);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The name 'OpenFKRecord' does not exist in the current context
-        private void mnuFKRecord65_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                OpenFKRecord(-32001);
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
         }
 
     }

@@ -938,6 +938,92 @@ namespace OPUS.Main
         {
             OpenSESubscription();
         }
+
+        private void mnuNotes_Click(object sender, EventArgs e)
+        {
+            OpenPatientNotepad();
+        }
+
+        /// <summary>
+        /// Opens the dental record of the customer with the given customer number.
+        /// </summary>
+        private void OpenFKRecord(int customerNo)
+        {
+            OpusGlobal objGlobal = OpusGlobal.Instance();
+            DataSet dtCustAll = objGlobal.MainWebService.GetCustomerByCustomerNo(customerNo);
+
+            if (dtCustAll.Tables["Customer"].Rows.Count != 0)
+            {
+                // Only the first returned row is used.
+                DataRow patrow = dtCustAll.Tables["Customer"].Rows[0];
+                int iOldActorID = objGlobal.ActiveCustomer.ActorID;
+                int iNewActorID = (int)patrow["ActorID"];
+
+                if (iNewActorID != iOldActorID)
+                    objGlobal.ChangeActiveCustomer(this, ActorType.Customer65Plus, iNewActorID, false, false, false, false);
+
+                Original.Journal objJournal = (Original.Journal)GetOpenedForm(typeof(Original.Journal));
+                if (objJournal == null)
+                {
+                    this.OpenDentalRecord(false, BusinessLogic.Enums.ElderixJournalFunction.View, -1, new Guid(), -1);
+                }
+                else
+                {
+                    objJournal.BringToFront();
+                }
+            }
+        }
+
+        private void mnuHealthDeclaration1_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenHealth();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+                // Besides HandleError, the message and stack trace are also shown directly to the
+                // user.
+                UserMessage.ShowError(exc.Message + "\n" + exc.StackTrace);
+            }
+        }
+
+        private void mnuDentalRecord1_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenDentalRecord(false, BusinessLogic.Enums.ElderixJournalFunction.View, -1, new Guid(), -1);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuFKRecord_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenFKRecord(-32000);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuFKRecord65_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenFKRecord(-32001);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 
 }

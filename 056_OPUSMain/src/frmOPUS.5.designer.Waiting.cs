@@ -22,19 +22,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenHealth' does not exist in the current context
-        private void OpusGlobal_OpenHealth(object sender, OPUS.Global.OpusFormEventArgs e)
-        {
-            try
-            {
-                OpenHealth();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'eSchedulerView' does not contain a definition for 'SchedulerMainView'
         private void OpusGlobal_OpenScheduler(object sender, EventArgs e)
         {

@@ -192,5 +192,16 @@ namespace OPUS.Main
             }
         }
 
+        private void OpusGlobal_OpenHealth(object sender, OPUS.Global.OpusFormEventArgs e)
+        {
+            try
+            {
+                OpenHealth();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -15,14 +15,8 @@ namespace OPUS.Main
             this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 497
             this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
-            // line 509
-            this.mnuHealthDeclaration1.Click += new System.EventHandler(this.mnuHealthDeclaration1_Click);
-            // line 515
-            this.mnuDentalRecord1.Click += new System.EventHandler(this.mnuDentalRecord1_Click);
             // line 557
             this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 575
-            this.mnuToday.Click += new System.EventHandler(this.mnuToday_Click);
             // line 611
             this.menuAccounting.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 657
@@ -67,10 +61,6 @@ namespace OPUS.Main
             this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
             // line 823
             this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
-            // line 835
-            this.mnuFKRecord.Click += new System.EventHandler(this.mnuFKRecord_Click);
-            // line 841
-            this.mnuFKRecord65.Click += new System.EventHandler(this.mnuFKRecord65_Click);
             // line 847
             this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
             // line 853
@@ -85,8 +75,6 @@ namespace OPUS.Main
             this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // line 924
             this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
-            // line 964
-            this.mnuCostEstimate.Click += new System.EventHandler(this.mnuCostEstimate_Click);
             // line 969
             this.mnuDentalRecord2.Click += new System.EventHandler(this.mnuDentalRecord2_Click);
             // line 975
@@ -156,8 +144,6 @@ namespace OPUS.Main
             mnuSamleregningTrygdekontor22.Click += new System.EventHandler(mnuSamleregningTrygdekontor22_Click);
             // line 236
             mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
-            // line 272
-            mnuEmptyHealthDeclaration.Click += new System.EventHandler(mnuEmptyHealthDeclaration_Click);
             // line 281
             this.mnuPrintoutLabels.Click += new System.EventHandler(this.menuPrintoutLabels_Click);
             // line 308
@@ -188,8 +174,6 @@ namespace OPUS.Main
             this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
             // line 462
             this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
-            // line 483
-            this.mnuNotes.Click += new System.EventHandler(this.mnuNotes_Click);
             // line 490
             this.mnuHealthDeclaration2.Click += new System.EventHandler(this.mnuHealthDeclaration2_Click);
             // line 512
@@ -198,14 +182,10 @@ namespace OPUS.Main
             menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 617
             mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
-            // line 647
-            mnuSNOMED.Click += new System.EventHandler(this.mnuSNOMED_Click);
             // line 661
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // line 704
             mnuChildrensDentalCare.Click += new System.EventHandler(mnuChildrensDentalCare_Click);
-            // line 718
-            mnuRefEpi.Click += new System.EventHandler(mnuRefEpi_Click);
             // line 739
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
             // line 792
@@ -220,10 +200,6 @@ namespace OPUS.Main
             this.mnuAccountingSoftware.Click += new System.EventHandler(mnuAccountingSoftware_Click);
             // line 887
             this.mnuPatient.Click += new System.EventHandler(mnuPatient_Click);
-            // line 894
-            this.mnuDigitalImaging.Click += new System.EventHandler(mnuDigitalImaging_Click);
-            // line 918
-            this.mnuDentiGroup2.Click += new System.EventHandler(mnuDentiGroup2_Click);
             // line 940
             this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
             // line 949
@@ -244,8 +220,6 @@ namespace OPUS.Main
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
             // line 1076
             this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
-            // line 1090
-            this.mnuPreblock.Click += new System.EventHandler(mnuPreblock_Click);
             // line 1097
             this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
             // line 1104

@@ -64,6 +64,9 @@ namespace OPUS.Main
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
             _objGlobal.CheckBusinessPassword = OpusGlobal_CheckBusinessPassword;
+            _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
+            _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
+            _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
 
             SetPermissions();
             Translate();
@@ -111,6 +114,7 @@ namespace OPUS.Main
             SetUp(this.mnuPlannerEmployee, "mnuPlannerEmployee", "Planner - provider");
             SetUp(this.mnuSchema, "mnuSchema", "Schema");
             SetUp(this.mnuRecallSettingsToolStripMenuItem, "mnuRecallSettingsToolStripMenuItem", "Recall settings");
+            this.mnuRecallSettingsToolStripMenuItem.Click += new EventHandler(this.mnuRecallSettingsToolStripMenuItem_Click);
             this.menuOptActiveEmployee.DropDownItems.AddRange(new ToolStripItem[] {
             this.mnuActiveProvInfo, this.menuOptActiveEmployeeAppointmentbook, this.mnuDentalRecordSetup, this.mnuPreDefDentalContract,
             this.mnuPrescriptionListsOwn, this.mnuPrintoutTextsPerBusiness, this.mnuSMSInfo, this.mnuSMSSetting, this.mnuSMSMultipleAppointments,
@@ -136,6 +140,7 @@ namespace OPUS.Main
             this.mnuEmployeePassword.Click += new EventHandler(this.mnuEmployeePassword_Click);
             SetUp(this.mnuAccountingSoftware1, "mnuAccountingSoftware1", "Accounting software");
             SetUp(this.mnuEmailSettings, "mnuEmailSettings", "E-mail settings");
+            this.mnuEmailSettings.Click += new EventHandler(this.mnuEmailSettings_Click);
             SetUp(this.mnuExternalServicesThisProvider, "mnuExternalServicesThisProvider", "External services");
             SetUp(this.mnuArrivalRegister2, "mnuArrivalRegister2", "Arrival register");
             this.mnuArrivalRegister2.Click += new EventHandler(this.mnuArrivalRegister2_Click);
@@ -148,6 +153,7 @@ namespace OPUS.Main
             SetUp(this.mnuGeneral, "mnuGeneral", "General");
             this.mnuGeneral.Click += new EventHandler(this.mnuGeneral_Click);
             SetUp(this.mnuOptAppointmentBook, "mnuOptAppointmentBook", "Appointment book");
+            this.mnuOptAppointmentBook.Click += new EventHandler(this.mnuOptAppointmentBook_Click);
             SetUp(this.mnuDigtalImgSoftw, "mnuDigtalImgSoftw", "Digital imaging software");
             this.mnuDigtalImgSoftw.Click += new EventHandler(this.mnuDigtalImgSoftw_Click);
             SetUp(this.mnuAccountingSoftw, "mnuAccountingSoftw", "Accounting software");
@@ -182,6 +188,7 @@ namespace OPUS.Main
             SetUp(this.mnuActiveCompanyInfo, "mnuActiveCompanyInfo", "Enterprise info");
             SetUp(this.mnuOptionsThisCompany, "mnuOptionsThisCompany", "Options");
             SetUp(this.mnuTreatmentGroups, "mnuTreatmentGroups", "Treatment groups");
+            this.mnuTreatmentGroups.Click += new EventHandler(this.mnuTreatmentGroups_Click);
             SetUp(this.mnuActiveEnterpriseTreatmentGroups, "mnuActiveEnterpriseTreatmentGroups", "Treatment groups of the enterprise");
             SetUp(this.mnuDentalRecordTexts, "mnuDentalRecordTexts", "Dental record texts");
             SetUp(this.mnuAppmtsRecallSetup2, "mnuAppmtsRecallSetup2", "Appointments and recall");
@@ -195,6 +202,8 @@ namespace OPUS.Main
             this.mnuALVENIA.Visible = false;
             SetUp(this.mnuAlveniaStatusSearch, "mnuAlveniaStatusSearch", "Status search");
             SetUp(this.mnuAlveniaPatientStatus, "mnuAlveniaPatientStatus", "Patient status");
+            this.mnuAlveniaStatusSearch.Click += new EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
+            this.mnuAlveniaPatientStatus.Click += new EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
             SetUp(this.mnuAlveniaTreatmentGroups, "mnuAlveniaTreatmentGroups", "Treatment groups");
             this.mnuAlveniaTreatmentGroups.Click += new EventHandler(this.mnuAlveniaTreatmentGroupsToolStripMenuItem_Click);
             SetUp(this.mnuAlveniaNewEmployee, "mnuAlveniaNewEmployee", "New provider");
@@ -260,6 +269,7 @@ namespace OPUS.Main
                 noteButtons[i].AutoSize = true;
                 noteButtons[i].Visible = false;
             }
+            this.cmdNBNote.Click += new EventHandler(this.cmdNBNote_Click);
             this.flowLayoutPanel1.Name = "flowLayoutPanel1";
             this.flowLayoutPanel1.Controls.AddRange(noteButtons);
             this.cmdBusiness.Name = "cmdBusiness";

@@ -207,12 +207,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenFrmSnomedToothHealthStatus' does not exist in the current context
-        private void mnuSNOMED_Click(object sender, EventArgs e)
-        {
-            OpenFrmSnomedToothHealthStatus();
-        }
-
         // waits for: The type or namespace name 'frmCfgAccLink' could not be found
         private void UpdateAccountsToNorwegianStandard(bool onlyUpdate = false)
         {

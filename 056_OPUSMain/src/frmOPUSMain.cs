@@ -277,5 +277,10 @@ namespace OPUS.Main
             MessageBroker.Instance().PostMessage(this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PriceList), MessageQueues.Main);
             RefreshAllForms();
         }
+
+        private void mnuSNOMED_Click(object sender, EventArgs e)
+        {
+            OpenFrmSnomedToothHealthStatus();
+        }
     }
 }

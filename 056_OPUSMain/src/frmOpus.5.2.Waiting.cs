@@ -42,20 +42,6 @@ namespace OPUS.Main
             frm.Show(this);
         }
 
-        // waits for: The name 'OpenPreblock' does not exist in the current context
-        private void mnuPreblock_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            try
-            {
-                OpenPreblock();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-
-        }
-
         // waits for: The type or namespace name 'OpusFormTag' could not be found
         /// <summary>
         /// Maximizes by docking to fill with no border instead of FormWindowState.Maximized. The
@@ -83,16 +69,6 @@ namespace OPUS.Main
                     frm.BringToFront();
                     frm.Select();
                 }
-            }
-        }
-
-        // waits for: The name 'OpenSchedulerSetting' does not exist in the current context
-        private void mnuOptAppointmentBook_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenSchedulerSetting();
-            } catch (Exception ex) {
-                HandleError(ex);
             }
         }
 
@@ -131,39 +107,10 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenImagingSoftware' does not exist in the current context
-        private void mnuDigitalImaging_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenImagingSoftware();
-            }
-            catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenWordProcessor' does not exist in the current context
         private void _cmdEconomy_Click(System.Object sender, EventArgs e)
         {
             OpenWordProcessor();
-        }
-
-        // waits for: The name 'OpenPatientNotepad' does not exist in the current context
-        private void cmdNBNote_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenPatientNotepad();
-        }
-
-        // waits for: The name 'OpenListEpikris' does not exist in the current context
-        private void mnuRefEpi_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenListEpikris();
-        }
-
-        // waits for: The name 'OpenEmptyHealth' does not exist in the current context
-        private void mnuEmptyHealthDeclaration_Click(System.Object eventSender, System.EventArgs eventArgs)
-        {
-            OpenEmptyHealth();
         }
 
         // waits for: The name 'OpenAutoReaderReadFile' does not exist in the current context
@@ -218,12 +165,6 @@ namespace OPUS.Main
         private void mnuDentiGroup1_Click(System.Object sender, System.EventArgs e)
         {
             OpenToolsExportDentiGroup();
-        }
-
-        // waits for: The name 'OpenToolsDentiGroup' does not exist in the current context
-        private void mnuDentiGroup2_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenToolsDentiGroup();
         }
 
         // waits for: The name 'OpenServiceFunctions' does not exist in the current context
@@ -360,13 +301,6 @@ namespace OPUS.Main
             {
                 HandleError(ex);
             }
-        }
-
-        // waits for: 'ElderixJournalFunction' does not contain a definition for 'OpenJournalForPrint'
-        private void mnuCostEstimate_Click(System.Object sender, System.EventArgs e)
-        {
-            OpenDentalRecord(false, ElderixJournalFunction.OpenJournalForPrint, -1, Guid.Empty, -1);
-            UserMessage.ShowInformation(string.Format("{0}\n{1}\n{2}", Properties.Resources.frmOpus_msgOpenCostEstimate, Properties.Resources.frmOpus_msgOpenCostEstimate2, Properties.Resources.frmOpus_msgOpenCostEstimate3));
         }
 
         // waits for: 'UISeTVR2008' does not contain a definition for 'TandenCheckPatient' and no accessible extension method 'TandenCheckPatient' accepting a first argument of type 'UISeTVR2008' could be found

@@ -801,5 +801,63 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuPreblock_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            try
+            {
+                OpenPreblock();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+
+        }
+
+        private void mnuOptAppointmentBook_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenSchedulerSetting();
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuDigitalImaging_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenImagingSoftware();
+            }
+            catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        private void cmdNBNote_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenPatientNotepad();
+        }
+
+        private void mnuRefEpi_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenListEpikris();
+        }
+
+        private void mnuEmptyHealthDeclaration_Click(System.Object eventSender, System.EventArgs eventArgs)
+        {
+            OpenEmptyHealth();
+        }
+
+        private void mnuDentiGroup2_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenToolsDentiGroup();
+        }
+
+        private void mnuCostEstimate_Click(System.Object sender, System.EventArgs e)
+        {
+            OpenDentalRecord(false, ElderixJournalFunction.OpenJournalForPrint, -1, Guid.Empty, -1);
+            UserMessage.ShowInformation(string.Format("{0}\n{1}\n{2}", Properties.Resources.frmOpus_msgOpenCostEstimate, Properties.Resources.frmOpus_msgOpenCostEstimate2, Properties.Resources.frmOpus_msgOpenCostEstimate3));
+        }
     }
 }

@@ -34,5 +34,10 @@ namespace OPUS.BusinessLogic.Enums
         , ReceivedReferal
         , SendReferal
         , Xray
+        // 056's main window opens the record under these names: the plain view, the record for its printout, the detailed
+        // receipt or invoice (the names above under another spelling).
+        , View = None
+        , OpenJournalForPrint = DentalJournalPrintout
+        , PrintReceiptOrInvoiceDetailed = PrintReceipOrInvoicetDetailed
     }
 }

@@ -1,0 +1,173 @@
+// Openers of the main window that its menu handlers, Elderix's run function and the OpusGlobal delegates call but that
+// stand nowhere in the first commit, written from their callers: each opens the screen of its name through the part
+// that holds it, as the sibling openers of frmOPUS.Menu.cs do: 007's Service (the notepad, the referral list, the
+// tooth-health status, the imaging program, DentiGroup, the dental record), 018's health declaration, 055's appointment
+// book settings, preblocks and day list.
+using System;
+using System.Windows.Forms;
+using OPUS.BusinessLogic.Enums;
+using OPUS.Data.Main;
+
+namespace OPUS.Main
+{
+    public sealed partial class frmOPUS
+    {
+        /// <summary>Opens the screen of a classic Service getter (none opens when it hands back nothing).</summary>
+        private void OpenClassicForm(Func<Form> getForm)
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = getForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Patient > Notes and the notepad button of the patient bar: the active patient's notepad.</summary>
+        private void OpenPatientNotepad()
+        {
+            OpenClassicForm(ClassicServiceObject.GetNotepadForm);
+        }
+
+        /// <summary>Reports > Referrals and epicrises: the referral list.</summary>
+        private void OpenListEpikris()
+        {
+            OpenClassicForm(ClassicServiceObject.GetListEpikrisForm);
+        }
+
+        /// <summary>Reports > SNOMED: the tooth-health status by SNOMED codes.</summary>
+        private void OpenFrmSnomedToothHealthStatus()
+        {
+            OpenClassicForm(ClassicServiceObject.GetFrmSnomedToothHealthStatus);
+        }
+
+        /// <summary>Tools > Digital imaging: starts the imaging program set up for this workstation for the active patient.</summary>
+        private void OpenImagingSoftware()
+        {
+            this.Refresh();
+            ClassicServiceObject.OpenImagingSoftware(this.Handle.ToInt32(), false, 0);
+        }
+
+        /// <summary>Tools > DentiGroup: starts DentiGroup over this window.</summary>
+        private void OpenToolsDentiGroup()
+        {
+            this.Refresh();
+            ClassicServiceObject.StartDentiGroup(this.Handle.ToInt32());
+        }
+
+        /// <summary>
+        /// The dental record of the active customer (007's Journal through Service.OpenDentalRecord, sized to this window), or
+        /// the one already open brought to the front. The callers name the record's function (Elderix's view, printout,
+        /// templates ...) and its ids; this version's Journal takes none of them, so each opens the record.
+        /// </summary>
+        private void OpenDentalRecord(bool isStartedFromElderix, ElderixJournalFunction function, int id, Guid guid, int value)
+        {
+            try
+            {
+                this.Refresh();
+                Form journal = GetOpenedForm(typeof(Original.Journal));
+                if (journal != null)
+                {
+                    journal.BringToFront();
+                    return;
+                }
+                Form newForm = ClassicServiceObject.OpenDentalRecord(this.ClientSize);
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void OpenDentalRecordElderix(bool isStartedFromElderix, ElderixJournalFunction function, int id, Guid guid, int value)
+        {
+            OpenDentalRecord(isStartedFromElderix, function, id, guid, value);
+        }
+
+        /// <summary>File/Patient > Health declaration: the active patient's health declarations (018's frmHealth).</summary>
+        private void OpenHealth()
+        {
+            try
+            {
+                this.Refresh();
+                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
+                {
+                    this.OpenForm(new OPUS.UI.Dental.Health.frmHealth(_objGlobal.ActiveCustomer.ActorID), false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Print > Empty health declaration: the declaration form printed for the active patient to fill in.</summary>
+        private void OpenEmptyHealth()
+        {
+            try
+            {
+                this.Refresh();
+                if (_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
+                {
+                    using (var frm = new OPUS.UI.Dental.Health.frmHealth(_objGlobal.ActiveCustomer.ActorID))
+                    {
+                        frm.PrintEmptyHealth(false);
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Options - This workstation > Appointment book: 055's appointment book settings.</summary>
+        private void OpenSchedulerSetting()
+        {
+            this.Refresh();
+            ObjUIScheduler.OpenSchedulerSetting();
+        }
+
+        /// <summary>Options - All providers > Appointment book > Preblocks: 055's preblock dialog.</summary>
+        private void OpenPreblock()
+        {
+            this.Refresh();
+            ObjUIScheduler.OpenPreblock(this);
+        }
+
+        /// <summary>Archive > Today: 055's list of today's appointments, as Appointments opens its list.</summary>
+        private void mnuToday_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                Form frm = this.ObjUIScheduler.GetToDayForm();
+                if (frm != null)
+                {
+                    OpenForm(frm, false, false, true, false);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+    
+        /// <summary>Options - Active enterprise > Treatment groups: the treatment groups, as the Patients menu opens them.</summary>
+        private void mnuTreatmentGroups_Click(object sender, EventArgs e)
+        {
+            OpenTreatmentGroups();
+        }
+    }
+}
