@@ -493,6 +493,7 @@ namespace OPUS.Main
             this.mnuLogOut.ShortcutKeys = System.Windows.Forms.Keys.F12;
             this.mnuLogOut.Size = new System.Drawing.Size(216, 22);
             this.mnuLogOut.Text = "Log Out";
+            this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
             // mnuRegCard
             this.mnuRegCard.Name = "mnuRegCard";
             this.mnuRegCard.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.P | System.Windows.Forms.Keys.Control)));

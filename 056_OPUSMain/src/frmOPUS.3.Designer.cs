@@ -442,6 +442,7 @@ namespace OPUS.Main
             this.mnuHealthDeclaration2.Name = "mnuHealthDeclaration2";
             this.mnuHealthDeclaration2.Size = new System.Drawing.Size(218, 22);
             this.mnuHealthDeclaration2.Text = "Health Declaration";
+            this.mnuHealthDeclaration2.Click += new System.EventHandler(this.mnuHealthDeclaration2_Click);
             //
             // mnuDeletedPeriodonticsCharts
             //
@@ -815,6 +816,7 @@ namespace OPUS.Main
             this.mnuAccountingSoftware.Name = "mnuAccountingSoftware";
             this.mnuAccountingSoftware.Size = new Size(214, 22);
             this.mnuAccountingSoftware.Text = "Accounting Software";
+            this.mnuAccountingSoftware.Click += new System.EventHandler(mnuAccountingSoftware_Click);
             //
             // menuCorrection
             //
@@ -1097,12 +1099,14 @@ namespace OPUS.Main
             this.mnuDentalRecordSettings.Size = new Size(239, 22);
             this.mnuDentalRecordSettings.Text = "Dental record settings";
             this.mnuDentalRecordSettings.Visible = false;
+            this.mnuDentalRecordSettings.Click += new System.EventHandler(mnuDentalRecordSettings_Click);
             //
             // mnuPatientCategories
             //
             this.mnuPatientCategories.Name = "mnuPatientCategories";
             this.mnuPatientCategories.Size = new Size(239, 22);
             this.mnuPatientCategories.Text = "Patient categories";
+            this.mnuPatientCategories.Click += new System.EventHandler(mnuPatientCategories_Click);
             //
             // mnuDiscountGroups
             //
@@ -1115,6 +1119,7 @@ namespace OPUS.Main
             this.mnuPatientMedicines.Name = "mnuPatientMedicines";
             this.mnuPatientMedicines.Size = new Size(239, 22);
             this.mnuPatientMedicines.Text = "Patient medicines";
+            this.mnuPatientMedicines.Click += new System.EventHandler(mnuPatientMedicines_Click);
             //
             // mnuPrescriptionLists
             //

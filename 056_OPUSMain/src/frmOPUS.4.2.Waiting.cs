@@ -21,12 +21,6 @@ namespace OPUS.Main
 {
 	public sealed partial class frmOPUS :frmBase
     {
-        // waits for: The name 'OpenSetupEmpDentalRecord' does not exist in the current context
-        private void mnuDentalRecordSetup_Click(object sender, EventArgs e)
-        {
-            OpenSetupEmpDentalRecord();
-        }
-
         // waits for: The type or namespace name 'NavEgenandelHandler' could not be found
         /// <summary>
         /// Checks the active patient's co-payment status. The button is disabled while the request
@@ -103,12 +97,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenPatientToothHealth' does not exist in the current context
-        private void mnuHealthDeclaration2_Click(object sender, System.EventArgs e)
-        {
-            OpenPatientToothHealth();
-        }
-
         // waits for: The type or namespace name 'frmShowMessage' could not be found
         private void OpusMessenger_ReceivedMessage(object sender, MessageArgs e)
         {
@@ -121,19 +109,6 @@ namespace OPUS.Main
             try
             {
                 this.OpenTreatmentList();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenPatientCategories' and no accessible extension method 'OpenPatientCategories' accepting a first argument of type 'frmOPUS' could be found
-        private void mnuPatientCategories_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.OpenPatientCategories();
             }
             catch (Exception exc)
             {
@@ -154,19 +129,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenPatientMedicines' and no accessible extension method 'OpenPatientMedicines' accepting a first argument of type 'frmOPUS' could be found
-        private void mnuPatientMedicines_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.OpenPatientMedicines();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: 'frmOPUS' does not contain a definition for 'OpenActiveCompany' and no accessible extension method 'OpenActiveCompany' accepting a first argument of type 'frmOPUS' could be found
         private void mnuPaymentTerms_Click(object sender, System.EventArgs e)
         {
@@ -178,50 +140,6 @@ namespace OPUS.Main
             {
                 HandleError(exc);
             }
-        }
-
-        // waits for: The name 'Logout' does not exist in the current context
-        /// <summary>
-        /// IsOpusClosing guards against running the save and logout sequence twice. It is set
-        /// before the work starts, and is reset only if the user cancels, so a later close attempt
-        /// runs the checks again.
-        /// </summary>
-        private void frmOPUS_FormClosing(object sender, FormClosingEventArgs e)
-        {
-            if (!_objGlobal.IsOpusClosing)
-            {
-                _objGlobal.IsOpusClosing = true;
-                // User settings are saved before the e-prescription check, so they are kept even
-                // if the close is later cancelled.
-                SaveSettings();
-
-                // Window state and logout apply only when someone is logged in.
-                if (_objGlobal.LoginInfo != null)
-                {
-                    SaveWindowState();
-                }
-
-                if (_objGlobal.LoginInfo != null)
-                {
-                    if (OkToCloseEPrescription())
-                    {
-                        Logout(true, false, false);
-                    }
-                    else
-                    {
-                        // Cancelling the close keeps the application open so the user can deal
-                        // with the unresolved prescription tasks that OkToCloseEPrescription has
-                        // just opened.
-                        e.Cancel = true;
-                        _objGlobal.IsOpusClosing = false;
-                        return;
-                    }
-                }
-            }
-
-            // Runs on every close that goes ahead, including one that arrives after IsOpusClosing
-            // was already set. It is not reached when the close is cancelled above.
-            EprescriptionClose();
         }
 
 

@@ -1024,6 +1024,83 @@ namespace OPUS.Main
                 HandleError(exc);
             }
         }
+
+        private void mnuDentalRecordSetup_Click(object sender, EventArgs e)
+        {
+            OpenSetupEmpDentalRecord();
+        }
+
+        private void mnuHealthDeclaration2_Click(object sender, System.EventArgs e)
+        {
+            OpenPatientToothHealth();
+        }
+
+        private void mnuPatientCategories_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.OpenPatientCategories();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuPatientMedicines_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.OpenPatientMedicines();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        /// <summary>
+        /// IsOpusClosing guards against running the save and logout sequence twice. It is set
+        /// before the work starts, and is reset only if the user cancels, so a later close attempt
+        /// runs the checks again.
+        /// </summary>
+        private void frmOPUS_FormClosing(object sender, FormClosingEventArgs e)
+        {
+            if (!_objGlobal.IsOpusClosing)
+            {
+                _objGlobal.IsOpusClosing = true;
+                // User settings are saved before the e-prescription check, so they are kept even
+                // if the close is later cancelled.
+                SaveSettings();
+
+                // Window state and logout apply only when someone is logged in.
+                if (_objGlobal.LoginInfo != null)
+                {
+                    SaveWindowState();
+                }
+
+                if (_objGlobal.LoginInfo != null)
+                {
+                    if (OkToCloseEPrescription())
+                    {
+                        Logout(true, false, false);
+                    }
+                    else
+                    {
+                        // Cancelling the close keeps the application open so the user can deal
+                        // with the unresolved prescription tasks that OkToCloseEPrescription has
+                        // just opened.
+                        e.Cancel = true;
+                        _objGlobal.IsOpusClosing = false;
+                        return;
+                    }
+                }
+            }
+
+            // Runs on every close that goes ahead, including one that arrives after IsOpusClosing
+            // was already set. It is not reached when the close is cancelled above.
+            EprescriptionClose();
+        }
     }
 
 }

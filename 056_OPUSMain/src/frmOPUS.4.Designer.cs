@@ -578,6 +578,7 @@ namespace OPUS.Main
             this.MainMenuStrip = this.mainMenu1;
             this.Name = "frmOPUS";
             this.Text = "OPUS";
+            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmOPUS_FormClosing);
             this.Load += new System.EventHandler(this.frmOPUS_Load);
             this.MdiChildActivate += new System.EventHandler(this.frmOpus_MdiChildActivate);
             ((System.ComponentModel.ISupportInitialize)(this.errorProvider)).EndInit();

@@ -13,8 +13,6 @@ namespace OPUS.Main
             this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // line 473
             this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 497
-            this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
             // line 557
             this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 611
@@ -174,8 +172,6 @@ namespace OPUS.Main
             this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
             // line 462
             this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
-            // line 490
-            this.mnuHealthDeclaration2.Click += new System.EventHandler(this.mnuHealthDeclaration2_Click);
             // line 512
             this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
             // line 529
@@ -196,8 +192,6 @@ namespace OPUS.Main
             this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 858
             this.mnuWordProcessor.Click += new System.EventHandler(this.mnuWordProcessor_Click);
-            // line 873
-            this.mnuAccountingSoftware.Click += new System.EventHandler(mnuAccountingSoftware_Click);
             // line 887
             this.mnuPatient.Click += new System.EventHandler(mnuPatient_Click);
             // line 940
@@ -226,14 +220,8 @@ namespace OPUS.Main
             this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
             // line 1147
             this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
-            // line 1170
-            this.mnuDentalRecordSettings.Click += new System.EventHandler(mnuDentalRecordSettings_Click);
-            // line 1177
-            this.mnuPatientCategories.Click += new System.EventHandler(mnuPatientCategories_Click);
             // line 1184
             this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
-            // line 1191
-            this.mnuPatientMedicines.Click += new System.EventHandler(mnuPatientMedicines_Click);
             // line 1198
             this.mnuPrescriptionLists.Click += new System.EventHandler(mnuPrescriptionLists_Click);
             // line 1205
@@ -283,8 +271,6 @@ namespace OPUS.Main
             this.restoreDownToolStripMenuItem.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // line 413
             this.maximizeToolStripMenuItem.Click += new System.EventHandler(this.maximizeToolStripMenuItem_Click);
-            // line 589
-            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmOPUS_FormClosing);
             // line 592
             this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             // line 593

@@ -7,6 +7,7 @@ using System;
 using System.Windows.Forms;
 using OPUS.BusinessLogic.Enums;
 using OPUS.Data.Main;
+using OPUS.Global;
 
 namespace OPUS.Main
 {
@@ -168,6 +169,57 @@ namespace OPUS.Main
         private void mnuTreatmentGroups_Click(object sender, EventArgs e)
         {
             OpenTreatmentGroups();
+        }
+    
+        /// <summary>Options - Active provider > Dental record: the provider's dental-record setup (007's frmCfgBehJr).</summary>
+        private void OpenSetupEmpDentalRecord()
+        {
+            OpenClassicForm(ClassicServiceObject.GetCfgBehJrForm);
+        }
+
+        /// <summary>Options - All providers > Dental record settings: the record settings (007's frmOpJour).</summary>
+        private void mnuDentalRecordSettings_Click(object sender, EventArgs e)
+        {
+            OpenClassicForm(ClassicServiceObject.GetOpenCfgJrWksForm);
+        }
+
+        /// <summary>Patient > Tooth health: the active patient's tooth-health data (007's frmTannlanradex).</summary>
+        private void OpenPatientToothHealth()
+        {
+            OpenClassicForm(ClassicServiceObject.GetTHDataForm);
+        }
+
+        /// <summary>Options - All providers > Patient categories: the category register (006's frmPatientCategory through the
+        /// message broker, as the archive list opens it), for no actor.</summary>
+        private void OpenPatientCategories()
+        {
+            this.Refresh();
+            OPUS.BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(this,
+                new OPUS.BusinessLogic.EventArg.OpenView.OpenPatientCategoryEventArgs(false, 0), OPUS.BusinessLogic.Coordinators.MessageQueues.Common);
+        }
+
+        /// <summary>Options - All providers > Medicines: 018's medicine register.</summary>
+        private void OpenPatientMedicines()
+        {
+            this.Refresh();
+            using (var frm = new OPUS.UI.Dental.frmMedicineManager())
+            {
+                frm.ShowDialog(this);
+            }
+        }
+
+        /// <summary>
+        /// Tools > Accounting software: starts the accounting program set up for this workstation (setting 9000/14 of the
+        /// computer, which 007's frmCfgAccLink saves and frmOmsetn starts); nothing starts when none is set up.
+        /// </summary>
+        private void OpenAccountingSoftware()
+        {
+            this.Refresh();
+            string program = Convert.ToString(new OPUS.Global.OpusSetting(false).GetSetting(9000, 14, _objGlobal.ActiveComputer.ComputerID, (SettingType)21));
+            if (!string.IsNullOrEmpty(program))
+            {
+                Microsoft.VisualBasic.Interaction.Shell(program, Microsoft.VisualBasic.AppWinStyle.NormalFocus);
+            }
         }
     }
 }

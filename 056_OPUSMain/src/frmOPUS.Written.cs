@@ -123,6 +123,7 @@ namespace OPUS.Main
             SetUp(this.menuOptActiveEmployee, "menuOptActiveEmployee", "Options - Active provider");
             SetUp(this.mnuActiveProvInfo, "mnuActiveProvInfo", "Provider info");
             SetUp(this.mnuDentalRecordSetup, "mnuDentalRecordSetup", "Dental record");
+            this.mnuDentalRecordSetup.Click += new EventHandler(this.mnuDentalRecordSetup_Click);
             SetUp(this.mnuPreDefDentalContract, "mnuPreDefDentalContract", "Predefined dental contracts");
             this.mnuPreDefDentalContract.Click += new EventHandler(this.mnuPreDefDentalContract_Click);
             SetUp(this.mnuPrescriptionListsOwn, "mnuPrescriptionListsOwn", "Prescription lists");

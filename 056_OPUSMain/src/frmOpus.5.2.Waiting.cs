@@ -82,16 +82,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenAccountingSoftware' does not exist in the current context
-        private void mnuAccountingSoftware_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenAccountingSoftware();
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'DeletePatient' does not exist in the current context
         private void mnuPatient_Click(System.Object sender, System.EventArgs e)
         {

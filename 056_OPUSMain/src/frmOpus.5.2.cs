@@ -859,5 +859,14 @@ namespace OPUS.Main
             OpenDentalRecord(false, ElderixJournalFunction.OpenJournalForPrint, -1, Guid.Empty, -1);
             UserMessage.ShowInformation(string.Format("{0}\n{1}\n{2}", Properties.Resources.frmOpus_msgOpenCostEstimate, Properties.Resources.frmOpus_msgOpenCostEstimate2, Properties.Resources.frmOpus_msgOpenCostEstimate3));
         }
+
+        private void mnuAccountingSoftware_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenAccountingSoftware();
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
     }
 }
