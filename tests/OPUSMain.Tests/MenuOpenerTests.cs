@@ -1,0 +1,69 @@
+using System;
+using System.Linq;
+using System.Reflection;
+using System.Text;
+using System.Windows.Forms;
+using OPUS.Main;
+using Xunit;
+
+namespace OPUSMain.Tests
+{
+    public class MenuOpenerTests
+    {
+        // Behind the login (frmOPUS made as program.MainWindow.cs makes it), one item of each top menu is clicked: it
+        // reaches its opener, whose screen or service stops at the login check (no SQL Server here) or opens.
+        [Theory]
+        [InlineData("mnuAppointmentBook1", "You are not logged in.")]   // File > Appointment book: 055's book
+        [InlineData("mnuToday", "You are not logged in.")]              // Archive > Today: 055's day list
+        [InlineData("mnuTurnoverSurvey", "OpenTurnoverSurvey")]         // Accounting > Turnover survey
+        [InlineData("mnuSkjemaTandbhdl14", "SkrivNoTrygdSkjema14")]     // Print > insurance form 2014
+        [InlineData("mnuAppointments", "OpenAppointments")]             // Patient > Appointments
+        [InlineData("mnuArchiveList", "OpenArchiveList")]               // Reports > Archive listing
+        [InlineData("mnuAutomaticRecall", "OpenArchiveList")]           // Tools > Automatic recall
+        [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
+        public void MenuItemReachesItsOpener(string item, string reached)
+        {
+            using (var main = new frmOPUS(new string[0]))
+            {
+                main.Show();
+                Assert.Contains(reached, Click(main, item));
+            }
+        }
+
+        private static ToolStripItem Find(ToolStripItemCollection items, string name)
+        {
+            foreach (ToolStripItem item in items)
+            {
+                if (item.Name == name) return item;
+                ToolStripItem inner = item is ToolStripMenuItem menu ? Find(menu.DropDownItems, name) : null;
+                if (inner != null) return inner;
+            }
+            return null;
+        }
+
+        /// <summary>Clicks the item; each dialog that opens is closed and noted with its text and the calls that led to it.</summary>
+        private static string Click(frmOPUS main, string name)
+        {
+            MenuStrip strip = main.MainMenuStrip ?? main.Controls.OfType<MenuStrip>().First();
+            ToolStripItem item = Find(strip.Items, name);
+            var seen = new StringBuilder();
+            using (var timer = new Timer { Interval = 100 })
+            {
+                timer.Tick += (s, e) =>
+                {
+                    foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f != main && f.Modal).ToList())
+                    {
+                        FieldInfo text = f.GetType().GetFields(BindingFlags.NonPublic | BindingFlags.Instance)
+                            .FirstOrDefault(x => x.FieldType == typeof(string) && x.Name.Contains("text"));
+                        seen.Append(f.GetType().Name).Append(' ').Append(text?.GetValue(f)).Append(' ').AppendLine(Environment.StackTrace);
+                        f.DialogResult = DialogResult.Cancel;
+                        f.Close();
+                    }
+                };
+                timer.Start();
+                item.PerformClick();
+            }
+            return seen.ToString();
+        }
+    }
+}
