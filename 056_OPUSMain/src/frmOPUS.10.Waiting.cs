@@ -360,19 +360,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'RefreshActiveOfficeData' does not exist in the current context
-        private void OpusGlobal_ActiveOfficeChanged(object sender, EventArgs e)
-        {
-            try
-            {
-                RefreshActiveOfficeData();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-         }
-
         // waits for: The name 'FillEmployeeSelector' does not exist in the current context
         private void OpusGlobal_ActiveEmployeeChanged(object sender, EventArgs e)
         {

@@ -211,6 +211,18 @@ namespace OPUS.Main
                 HandleError(exception);
             }
         }
+
+        private void OpusGlobal_ActiveOfficeChanged(object sender, EventArgs e)
+        {
+            try
+            {
+                RefreshActiveOfficeData();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+         }
     }
 
 }

@@ -146,19 +146,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'RefreshActiveUserData' does not exist in the current context
-        private void OpusGlobal_ActiveUserRefreshed(object sender, System.EventArgs e)
-        {
-            try
-            {
-                RefreshActiveUserData();
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
         // waits for: 'enumCustomerChangedType' does not contain a definition for 'NewCustomer'
         private void OpusGlobal_ActivePatientRefreshed(object sender, System.EventArgs e)
         {
@@ -207,32 +194,6 @@ namespace OPUS.Main
         private void RefreshActiveEmployeeData()
         {            
             ToggleEconomyButton();
-        }
-
-        // waits for: The name 'RefreshActiveBusinessData' does not exist in the current context
-        private void OpusGlobal_ActiveBusinessRefreshed(object sender, System.EventArgs e)
-        {
-            try
-            {
-                RefreshActiveBusinessData();                
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
-        // waits for: The name 'RefreshActiveOfficeData' does not exist in the current context
-        private void OpusGlobal_ActiveOfficeRefreshed(object sender, System.EventArgs e)
-        {
-            try
-            {
-                RefreshActiveOfficeData();
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
         }
 
         // waits for: 'OpusPWType' does not contain a definition for 'ActiveEmployee'

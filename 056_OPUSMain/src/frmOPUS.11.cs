@@ -729,5 +729,41 @@ namespace OPUS.Main
                 return DialogResult.Cancel;
             }
         }
+
+        private void OpusGlobal_ActiveUserRefreshed(object sender, System.EventArgs e)
+        {
+            try
+            {
+                RefreshActiveUserData();
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
+
+        private void OpusGlobal_ActiveBusinessRefreshed(object sender, System.EventArgs e)
+        {
+            try
+            {
+                RefreshActiveBusinessData();                
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
+
+        private void OpusGlobal_ActiveOfficeRefreshed(object sender, System.EventArgs e)
+        {
+            try
+            {
+                RefreshActiveOfficeData();
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
     }
 }

@@ -153,29 +153,6 @@ namespace OPUS.Main
         }
 
         // waits for: The name 'appActive' does not exist in the current context
-        [PermissionSet(SecurityAction.Demand, Name = "FullTrust")]
-        protected override void WndProc(ref Message m)
-        {
-            switch (m.Msg)
-            {
-                case 0x1C:
-                    appActive = ((int)m.WParam != 0);
-                    Invalidate();
-                    break;
-                case 0x4A:
-                    // WM_COPYDATA
-                    OPUS.BusinessLogic.Controllers.VisiQuickImageReceiverController controller= OPUS.BusinessLogic.Controllers.VisiQuickImageReceiverController.Instance();
-                    if (controller.SenderIsVisiQuick(m))
-                    {
-                        controller.NewImageReceived(m.LParam);
-                        OpusGlobal.Instance().OnVisiQuickImageReceived(this, controller.OutPath, controller.OutFormat);
-                    }
-                    break;
-            }
-            base.WndProc(ref m);
-        }
-
-        // waits for: The name 'appActive' does not exist in the current context
         private void CheckDisableClipboard()
         {
             try

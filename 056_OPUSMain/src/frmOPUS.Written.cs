@@ -67,6 +67,10 @@ namespace OPUS.Main
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
+            _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
+            _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
+            _objGlobal.ActiveUserRefreshed += OpusGlobal_ActiveUserRefreshed;
+            _objGlobal.ActiveBusinessRefreshed += OpusGlobal_ActiveBusinessRefreshed;
 
             SetPermissions();
             Translate();

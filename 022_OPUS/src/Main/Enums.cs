@@ -398,6 +398,19 @@ namespace OPUS.Main
         Orthodontia = DentalOrtho
     }
 
+    /// <summary>
+    /// Written from its readers: the initial-balance menus of 056's main window hand 018's UIDental.OpenInitialBalance one
+    /// of these, which 007's Service.OpenInitialBalance passes on as the classic Balanse form's load type (a Short). The
+    /// Balanse form's own load types 3 (saved at once in Swedish) and 5 (the due date) are named by its callers; no file
+    /// gives these, so they take the next free values after 5.
+    /// </summary>
+    public enum BalanceLoadType : short
+    {
+        TVR2008 = 6,
+        InheritedBalance2 = 7,
+        ForTVR2008 = 8
+    }
+
     public enum OpusWindowType
     {
         None = 0,
