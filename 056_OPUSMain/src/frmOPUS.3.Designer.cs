@@ -22,12 +22,14 @@ namespace OPUS.Main
             mnuStonadBidrag.Name = "mnuStonadBidrag";
             mnuStonadBidrag.Size = new System.Drawing.Size(344, 22);
             mnuStonadBidrag.Text = "Søknad om &stønad/bidrag IA 05-22.10";
+            mnuStonadBidrag.Click += new System.EventHandler(mnuStonadBidrag_Click);
             // 
             // mnuYrkesskade
             // 
             mnuYrkesskade.Name = "mnuYrkesskade";
             mnuYrkesskade.Size = new System.Drawing.Size(344, 22);
             mnuYrkesskade.Text = "Tannlegeerklæring ved &yrkesskade IA 13-00.08";
+            mnuYrkesskade.Click += new System.EventHandler(mnuYrkesskade_Click);
             // 
             // mnuSkjemaTandbhdl
             // 
@@ -46,6 +48,7 @@ namespace OPUS.Main
             mnuSkjemaTandbhdl09.Name = "mnuSkjemaTandbhdl09";
             mnuSkjemaTandbhdl09.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl09.Text = "Skjema for tannbehandling IA 05-06.20 (200&9)";
+            mnuSkjemaTandbhdl09.Click += new System.EventHandler(mnuSkjemaTandbhdl09_Click);
             // 
             // mnuSkjemaTandbhdl13
             // 
@@ -247,6 +250,7 @@ namespace OPUS.Main
             this.mnuPrintoutLabels.Name = "mnuPrintoutLabels";
             this.mnuPrintoutLabels.Size = new System.Drawing.Size(215, 22);
             this.mnuPrintoutLabels.Text = "Printout labels";
+            this.mnuPrintoutLabels.Click += new System.EventHandler(this.menuPrintoutLabels_Click);
             this.mnuPrintoutLabels.Visible = false;
 
             //
@@ -274,6 +278,7 @@ namespace OPUS.Main
             this.mnuPrintScreen.ShortcutKeys = Keys.S | Keys.Control;
             this.mnuPrintScreen.Size = new System.Drawing.Size(215, 22);
             this.mnuPrintScreen.Text = "Print Screen ";
+            this.mnuPrintScreen.Click += new System.EventHandler(this.mnuPrintScreen_Click);
             //
             // toolStripSeparator3
             //
@@ -567,6 +572,7 @@ namespace OPUS.Main
             mnuDRStatistic.Name = "mnuDRStatistic";
             mnuDRStatistic.Size = new System.Drawing.Size(238, 22);
             mnuDRStatistic.Text = "Dental Record Statistics";
+            mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
             // 
             // mnuPatientStatistics
             // 
@@ -936,12 +942,14 @@ namespace OPUS.Main
             this.mnuUserManager.Name = "mnuUserManager";
             this.mnuUserManager.Size = new Size(171, 22);
             this.mnuUserManager.Text = "Users";
+            this.mnuUserManager.Click += new System.EventHandler(mnuUserManager_Click);
             //
             // mnuUserGroupManager
             //
             this.mnuUserGroupManager.Name = "mnuUserGroupManager";
             this.mnuUserGroupManager.Size = new Size(171, 22);
             this.mnuUserGroupManager.Text = "User Groups";
+            this.mnuUserGroupManager.Click += new System.EventHandler(mnuUserGroupManager_Click);
             // 
             // userPKILoginListToolStripMenuItem
             // 
@@ -1132,6 +1140,7 @@ namespace OPUS.Main
             this.mnuReportTexts.Name = "mnuReportTexts";
             this.mnuReportTexts.Size = new Size(239, 22);
             this.mnuReportTexts.Text = "Printout texts";
+            this.mnuReportTexts.Click += new System.EventHandler(mnuReportTexts_Click);
             //
             // mnuHealthID
             //
@@ -1206,6 +1215,7 @@ namespace OPUS.Main
             this.mnuDBManager.Size = new Size(239, 22);
             this.mnuDBManager.Text = "DBManager";
             this.mnuDBManager.Visible = false;
+            this.mnuDBManager.Click += new System.EventHandler(this.mnuDBManager_Click);
             //
             // mnuLicense
             //

@@ -33,8 +33,6 @@ namespace OPUS.Main
             this.mnuPayEx.Click += new System.EventHandler(this.mnuPayEx_Click);
             // line 697
             this.mnuRivr.Click += new System.EventHandler(this.mnuRivr_Click);
-            // line 723
-            this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // line 728
             this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
             // line 746
@@ -43,8 +41,6 @@ namespace OPUS.Main
             this.mnuReprintReconciliation.Click += new System.EventHandler(this.mnuReprintReconciliation_Click);
             // line 760
             this.mnuInitialBalance.Click += new System.EventHandler(this.menuInitialBalance_Click);
-            // line 765
-            this.mnuCalculator.Click += new System.EventHandler(this.mnuCalculator_Click);
             // line 780
             this.mnuInitialComp2008.Click += new System.EventHandler(this.mnuInitialComp2008_Click);
             // line 786
@@ -82,16 +78,10 @@ namespace OPUS.Main
         // frmOPUS.3.Designer.cs
         private void WaitingHandlers_frmOPUS_3_Designer_cs()
         {
-            // line 25
-            mnuStonadBidrag.Click += new System.EventHandler(mnuStonadBidrag_Click);
-            // line 32
-            mnuYrkesskade.Click += new System.EventHandler(mnuYrkesskade_Click);
             // line 39
             mnuSkjemaTandbhdl.Click += new System.EventHandler(mnuSkjemaTandbhdl_Click);
             // line 46
             mnuSkjemaTandbhdl08.Click += new System.EventHandler(mnuSkjemaTandbhdl08_Click);
-            // line 53
-            mnuSkjemaTandbhdl09.Click += new System.EventHandler(mnuSkjemaTandbhdl09_Click);
             // line 60
             mnuSkjemaTandbhdl13.Click += new System.EventHandler(mnuSkjemaTandbhdl13_Click);
             // line 74
@@ -142,10 +132,6 @@ namespace OPUS.Main
             mnuSamleregningTrygdekontor22.Click += new System.EventHandler(mnuSamleregningTrygdekontor22_Click);
             // line 236
             mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
-            // line 281
-            this.mnuPrintoutLabels.Click += new System.EventHandler(this.menuPrintoutLabels_Click);
-            // line 308
-            this.mnuPrintScreen.Click += new System.EventHandler(this.mnuPrintScreen_Click);
             // line 339
             this.mnuIcelandInjuryCertificate.Click += new System.EventHandler(this.mnuIcelandInjuryCertificate_Click);
             // line 346
@@ -176,8 +162,6 @@ namespace OPUS.Main
             this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
             // line 529
             menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 617
-            mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
             // line 661
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
             // line 704
@@ -204,10 +188,6 @@ namespace OPUS.Main
             this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
             // line 985
             this.mnuServiceFunctions.Click += new System.EventHandler(mnuServiceFunctions_Click);
-            // line 999
-            this.mnuUserManager.Click += new System.EventHandler(mnuUserManager_Click);
-            // line 1006
-            this.mnuUserGroupManager.Click += new System.EventHandler(mnuUserGroupManager_Click);
             // line 1033
             this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
             // line 1047
@@ -224,14 +204,10 @@ namespace OPUS.Main
             this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
             // line 1198
             this.mnuPrescriptionLists.Click += new System.EventHandler(mnuPrescriptionLists_Click);
-            // line 1205
-            this.mnuReportTexts.Click += new System.EventHandler(mnuReportTexts_Click);
             // line 1213
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
-            // line 1282
-            this.mnuDBManager.Click += new System.EventHandler(this.mnuDBManager_Click);
             // line 1290
             this.mnuLicense.Click += new System.EventHandler(mnuLicense_Click);
             // line 1297

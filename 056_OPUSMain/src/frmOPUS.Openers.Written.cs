@@ -221,5 +221,187 @@ namespace OPUS.Main
                 Microsoft.VisualBasic.Interaction.Shell(program, Microsoft.VisualBasic.AppWinStyle.NormalFocus);
             }
         }
+    
+        /// <summary>Print > Insurance forms: the application for support/contribution (IA 05-22.10), the dentist's statement on an
+        /// occupational injury (IA 13-00.08) and the treatment form of 2009 (IA 05-06.20), printed by 007's Service.</summary>
+        private void mnuStonadBidrag_Click(object sender, EventArgs e)
+        {
+            PrintClassic(ClassicServiceObject.PrintIA052210);
+        }
+
+        private void mnuYrkesskade_Click(object sender, EventArgs e)
+        {
+            PrintClassic(ClassicServiceObject.PrintIA130008);
+        }
+
+        private void mnuSkjemaTandbhdl09_Click(object sender, EventArgs e)
+        {
+            PrintClassic(ClassicServiceObject.PrintIA050620_09);
+        }
+
+        private void PrintClassic(Action print)
+        {
+            try
+            {
+                this.Refresh();
+                print();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Print > Printout labels, Reports > Dental record statistics, Options - All providers > Report texts: the
+        /// openers the other menus of this version call.</summary>
+        private void menuPrintoutLabels_Click(object sender, EventArgs e)
+        {
+            OpenPrintoutLabels();
+        }
+
+        private void mnuDRStatistic_Click(object sender, EventArgs e)
+        {
+            OpenDRStatistic(false);
+        }
+
+        private void mnuReportTexts_Click(object sender, EventArgs e)
+        {
+            OpenReportTexts();
+        }
+
+        /// <summary>Accounting > Outstanding invoices: 007's survey of outstanding invoices (Service.GetOutstandingSurvey).</summary>
+        private void mnuPayableSurvey_Click(object sender, EventArgs e)
+        {
+            OpenOutstandingSurvey(false);
+        }
+
+        private void OpenOutstandingSurvey(bool isStartedFromElderix)
+        {
+            OpenClassicForm(() => ClassicServiceObject.GetOutstandingSurvey(isStartedFromElderix));
+        }
+
+        /// <summary>Options - All providers > Users and User groups: 032's user and user-group registers.</summary>
+        private void mnuUserManager_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                using (var frm = new OPUS.UI.Main.frmUser())
+                {
+                    frm.ShowDialog(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuUserGroupManager_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                using (var frm = new OPUS.UI.Main.frmUserGroup(true))
+                {
+                    frm.ShowDialog(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Options - Active provider > Provider info: the active provider's card (032's frmEmployee).</summary>
+        private void mnuActiveProvInfo_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                using (var frm = new OPUS.UI.Main.frmEmployee(_objGlobal.ActiveEmployee.ActorID))
+                {
+                    frm.ShowDialog(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Options - All providers > Database manager: 068's database manager on the logged-in database.</summary>
+        private void mnuDBManager_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                this.OpenForm(new OPUS.UI.DBManager.frmDatabaseManager(_objGlobal.LoginInfo, (OPUS.General.OpusApplication)_objGlobal.App), false, false, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Help > About and Elderix's "AboutOpusDental": the about box (038's frmAbout, as the database tool shows it).</summary>
+        private void mnuAbout_Click(object sender, EventArgs e)
+        {
+            OpenAbout();
+        }
+
+        private void OpenAbout()
+        {
+            try
+            {
+                this.Refresh();
+                using (var frm = new OPUS.UI.DBTools.frmAbout(_objGlobal.LoginInfo, (OPUS.General.OpusApplication)_objGlobal.App))
+                {
+                    frm.ShowDialog(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Accounting > Calculator: the calculator of the workstation (a host program).</summary>
+        private void mnuCalculator_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                System.Diagnostics.Process.Start("calc.exe");
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>Print > Print screen: the main window as it stands, printed on the default printer.</summary>
+        private void mnuPrintScreen_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                using (var image = new System.Drawing.Bitmap(this.Width, this.Height))
+                using (var document = new System.Drawing.Printing.PrintDocument())
+                {
+                    this.DrawToBitmap(image, new System.Drawing.Rectangle(0, 0, this.Width, this.Height));
+                    document.DefaultPageSettings.Landscape = this.Width > this.Height;
+                    document.PrintPage += (s, p) =>
+                    {
+                        System.Drawing.Rectangle page = p.MarginBounds;
+                        float scale = Math.Min((float)page.Width / image.Width, (float)page.Height / image.Height);
+                        p.Graphics.DrawImage(image, page.X, page.Y, image.Width * scale, image.Height * scale);
+                    };
+                    document.Print();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

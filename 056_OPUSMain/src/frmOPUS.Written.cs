@@ -126,6 +126,7 @@ namespace OPUS.Main
             this.mnuEmailSettings, this.mnuExternalServicesThisProvider, this.mnuArrivalRegister2 });
             SetUp(this.menuOptActiveEmployee, "menuOptActiveEmployee", "Options - Active provider");
             SetUp(this.mnuActiveProvInfo, "mnuActiveProvInfo", "Provider info");
+            this.mnuActiveProvInfo.Click += new EventHandler(this.mnuActiveProvInfo_Click);
             SetUp(this.mnuDentalRecordSetup, "mnuDentalRecordSetup", "Dental record");
             this.mnuDentalRecordSetup.Click += new EventHandler(this.mnuDentalRecordSetup_Click);
             SetUp(this.mnuPreDefDentalContract, "mnuPreDefDentalContract", "Predefined dental contracts");
@@ -254,6 +255,7 @@ namespace OPUS.Main
             this.mnuFBDOnline.Click += new EventHandler(this.mnuFBDOnline_Click);
             this.toolStripSeparator13.Name = "toolStripSeparator13";
             SetUp(this.mnuAbout, "mnuAbout", "About");
+            this.mnuAbout.Click += new EventHandler(this.mnuAbout_Click);
 
             // menuOpusWeb, menuSFM
             SetUp(this.menuOpusWeb, "menuOpusWeb", "OpusWeb");
