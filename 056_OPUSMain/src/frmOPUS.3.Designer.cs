@@ -808,6 +808,7 @@ namespace OPUS.Main
             this.mnuWordProcessor.Name = "mnuWordProcessor";
             this.mnuWordProcessor.Size = new Size(214, 22);
             this.mnuWordProcessor.Text = "Word Processor";
+            this.mnuWordProcessor.Click += new System.EventHandler(this.mnuWordProcessor_Click);
             //
             // mnuOpusMessenger
             //

@@ -10,6 +10,7 @@ namespace OPUS.Main
             this._cmdCash.Size = new System.Drawing.Size(50, 24);
             this._cmdCash.TabIndex = 37;
             this._cmdCash.Text = "Cash";
+            this._cmdCash.Click += new System.EventHandler(this._cmdCash_Click);
             // 
             // _cmdInvoice
             // 
@@ -45,6 +46,7 @@ namespace OPUS.Main
             this._cmdEconomy.Size = new System.Drawing.Size(50, 24);
             this._cmdEconomy.TabIndex = 32;
             this._cmdEconomy.Text = "Economy";
+            this._cmdEconomy.Click += new System.EventHandler(this._cmdEconomy_Click);
             // 
             // _cmdPayment
             // 
@@ -62,6 +64,7 @@ namespace OPUS.Main
             this._cmdPayment.Size = new System.Drawing.Size(50, 24);
             this._cmdPayment.TabIndex = 33;
             this._cmdPayment.Text = "Payment";
+            this._cmdPayment.Click += new System.EventHandler(this._cmdPayment_Click);
             // 
             // tableLayoutPanel1
             // 
@@ -151,6 +154,7 @@ namespace OPUS.Main
             this._cmdCard.TabIndex = 39;
             this._cmdCard.Text = "Card";
             this._cmdCard.UseVisualStyleBackColor = false;
+            this._cmdCard.Click += new System.EventHandler(this._cmdCard_Click);
             // 
             // _cmdALVENIAStatus
             // 

@@ -174,8 +174,6 @@ namespace OPUS.Main
             this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
             // line 836
             this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 858
-            this.mnuWordProcessor.Click += new System.EventHandler(this.mnuWordProcessor_Click);
             // line 887
             this.mnuPatient.Click += new System.EventHandler(mnuPatient_Click);
             // line 940
@@ -231,16 +229,8 @@ namespace OPUS.Main
         // frmOPUS.4.Designer.cs
         private void WaitingHandlers_frmOPUS_4_Designer_cs()
         {
-            // line 13
-            this._cmdCash.Click += new System.EventHandler(this._cmdCash_Click);
             // line 49
             this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
-            // line 50
-            this._cmdEconomy.Click += new System.EventHandler(this._cmdEconomy_Click);
-            // line 68
-            this._cmdPayment.Click += new System.EventHandler(this._cmdPayment_Click);
-            // line 158
-            this._cmdCard.Click += new System.EventHandler(this._cmdCard_Click);
             // line 382
             this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // line 406

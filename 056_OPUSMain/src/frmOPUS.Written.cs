@@ -72,6 +72,7 @@ namespace OPUS.Main
             _objGlobal.ActiveUserRefreshed += OpusGlobal_ActiveUserRefreshed;
             _objGlobal.ActiveBusinessRefreshed += OpusGlobal_ActiveBusinessRefreshed;
 
+            WireToolBar();
             SetPermissions();
             Translate();
         }
@@ -277,6 +278,9 @@ namespace OPUS.Main
                 noteButtons[i].Visible = false;
             }
             this.cmdNBNote.Click += new EventHandler(this.cmdNBNote_Click);
+            // Patient > Status and Klinikk > Status search: the patient's status and the status search, as ALVENIA's items
+            this.mnuStatus.Click += new EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
+            this.menuItem3.Click += new EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
             this.flowLayoutPanel1.Name = "flowLayoutPanel1";
             this.flowLayoutPanel1.Controls.AddRange(noteButtons);
             this.cmdBusiness.Name = "cmdBusiness";

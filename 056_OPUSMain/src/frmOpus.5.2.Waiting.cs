@@ -72,16 +72,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenWordProcessor' does not exist in the current context
-        private void mnuWordProcessor_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                OpenWordProcessor();
-            } catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'DeletePatient' does not exist in the current context
         private void mnuPatient_Click(System.Object sender, System.EventArgs e)
         {
@@ -95,12 +85,6 @@ namespace OPUS.Main
             catch (Exception ex) {
                 HandleError(ex);
             }
-        }
-
-        // waits for: The name 'OpenWordProcessor' does not exist in the current context
-        private void _cmdEconomy_Click(System.Object sender, EventArgs e)
-        {
-            OpenWordProcessor();
         }
 
         // waits for: The name 'OpenAutoReaderReadFile' does not exist in the current context

@@ -868,5 +868,19 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuWordProcessor_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                OpenWordProcessor();
+            } catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
+
+        private void _cmdEconomy_Click(System.Object sender, EventArgs e)
+        {
+            OpenWordProcessor();
+        }
     }
 }
