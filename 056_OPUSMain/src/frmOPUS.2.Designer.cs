@@ -493,6 +493,7 @@ namespace OPUS.Main
             this.mnuLogOut.ShortcutKeys = System.Windows.Forms.Keys.F12;
             this.mnuLogOut.Size = new System.Drawing.Size(216, 22);
             this.mnuLogOut.Text = "Log Out";
+            this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
             // mnuRegCard
             this.mnuRegCard.Name = "mnuRegCard";
             this.mnuRegCard.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.P | System.Windows.Forms.Keys.Control)));
@@ -504,11 +505,13 @@ namespace OPUS.Main
             this.mnuHealthDeclaration1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.H | System.Windows.Forms.Keys.Control)));
             this.mnuHealthDeclaration1.Size = new System.Drawing.Size(216, 22);
             this.mnuHealthDeclaration1.Text = "Health Declaration";
+            this.mnuHealthDeclaration1.Click += new System.EventHandler(this.mnuHealthDeclaration1_Click);
             // mnuDentalRecord1
             this.mnuDentalRecord1.Name = "mnuDentalRecord1";
             this.mnuDentalRecord1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.J | System.Windows.Forms.Keys.Control)));
             this.mnuDentalRecord1.Size = new System.Drawing.Size(216, 22);
             this.mnuDentalRecord1.Text = "Dental Record";
+            this.mnuDentalRecord1.Click += new System.EventHandler(this.mnuDentalRecord1_Click);
             // mnuAppointmentBook1
             this.mnuAppointmentBook1.Name = "mnuAppointmentBook1";
             this.mnuAppointmentBook1.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.T | System.Windows.Forms.Keys.Control)));
@@ -567,6 +570,7 @@ namespace OPUS.Main
             this.mnuToday.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.D | System.Windows.Forms.Keys.Control)));
             this.mnuToday.Size = new System.Drawing.Size(202, 22);
             this.mnuToday.Text = "Today\'s patients";
+            this.mnuToday.Click += new System.EventHandler(this.mnuToday_Click);
             // menuAccounting
             this.menuAccounting.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuCashCardPayment,
@@ -712,6 +716,7 @@ namespace OPUS.Main
             this.mnuPayableSurvey.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.R | System.Windows.Forms.Keys.Control)));
             this.mnuPayableSurvey.Size = new System.Drawing.Size(248, 22);
             this.mnuPayableSurvey.Text = "Payable Survey";
+            this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // mnuPatientBalanceReport
             this.mnuPatientBalanceReport.Name = "mnuPatientBalanceReport";
             this.mnuPatientBalanceReport.Size = new System.Drawing.Size(248, 22);
@@ -749,6 +754,7 @@ namespace OPUS.Main
             this.mnuCalculator.Name = "mnuCalculator";
             this.mnuCalculator.Size = new System.Drawing.Size(248, 22);
             this.mnuCalculator.Text = "Calculator";
+            this.mnuCalculator.Click += new System.EventHandler(this.mnuCalculator_Click);
             // mnuHCP
             this.mnuHCP.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuInitialComp2008,
@@ -811,11 +817,13 @@ namespace OPUS.Main
             this.mnuFKRecord.Size = new System.Drawing.Size(248, 22);
             this.mnuFKRecord.Text = "\'FK\' Record";
             this.mnuFKRecord.Visible = false;
+            this.mnuFKRecord.Click += new System.EventHandler(this.mnuFKRecord_Click);
             // mnuFKRecord65
             this.mnuFKRecord65.Name = "mnuFKRecord65";
             this.mnuFKRecord65.Size = new System.Drawing.Size(248, 22);
             this.mnuFKRecord65.Text = "\'FK\' Record 65+";
             this.mnuFKRecord65.Visible = false;
+            this.mnuFKRecord65.Click += new System.EventHandler(this.mnuFKRecord65_Click);
             // mnuDentalCareContract2008list
             this.mnuDentalCareContract2008list.Name = "mnuDentalCareContract2008list";
             this.mnuDentalCareContract2008list.Size = new System.Drawing.Size(248, 22);
@@ -931,6 +939,7 @@ namespace OPUS.Main
             this.mnuCostEstimate.Name = "mnuCostEstimate";
             this.mnuCostEstimate.Size = new System.Drawing.Size(215, 22);
             this.mnuCostEstimate.Text = "Cost Estimate";
+            this.mnuCostEstimate.Click += new System.EventHandler(this.mnuCostEstimate_Click);
             // mnuDentalRecord2
             this.mnuDentalRecord2.Name = "mnuDentalRecord2";
             this.mnuDentalRecord2.Size = new System.Drawing.Size(215, 22);

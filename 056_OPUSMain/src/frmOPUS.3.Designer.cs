@@ -22,12 +22,14 @@ namespace OPUS.Main
             mnuStonadBidrag.Name = "mnuStonadBidrag";
             mnuStonadBidrag.Size = new System.Drawing.Size(344, 22);
             mnuStonadBidrag.Text = "Søknad om &stønad/bidrag IA 05-22.10";
+            mnuStonadBidrag.Click += new System.EventHandler(mnuStonadBidrag_Click);
             // 
             // mnuYrkesskade
             // 
             mnuYrkesskade.Name = "mnuYrkesskade";
             mnuYrkesskade.Size = new System.Drawing.Size(344, 22);
             mnuYrkesskade.Text = "Tannlegeerklæring ved &yrkesskade IA 13-00.08";
+            mnuYrkesskade.Click += new System.EventHandler(mnuYrkesskade_Click);
             // 
             // mnuSkjemaTandbhdl
             // 
@@ -46,6 +48,7 @@ namespace OPUS.Main
             mnuSkjemaTandbhdl09.Name = "mnuSkjemaTandbhdl09";
             mnuSkjemaTandbhdl09.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl09.Text = "Skjema for tannbehandling IA 05-06.20 (200&9)";
+            mnuSkjemaTandbhdl09.Click += new System.EventHandler(mnuSkjemaTandbhdl09_Click);
             // 
             // mnuSkjemaTandbhdl13
             // 
@@ -58,6 +61,7 @@ namespace OPUS.Main
             mnuSkjemaTandbhdl14.Name = "mnuSkjemaTandbhdl14";
             mnuSkjemaTandbhdl14.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl14.Text = "Skjema for tannbehandling IA 05-06.20 (2014)";
+            mnuSkjemaTandbhdl14.Click += new System.EventHandler(this.mnuSkjemaTandbhdl14_Click);
             // 
             // mnuSkjemaTandbhdl15
             // 
@@ -238,6 +242,7 @@ namespace OPUS.Main
             mnuEmptyHealthDeclaration.Name = "mnuEmptyHealthDeclaration";
             mnuEmptyHealthDeclaration.Size = new System.Drawing.Size(215, 22);
             mnuEmptyHealthDeclaration.Text = "Empty Health Declaration";
+            mnuEmptyHealthDeclaration.Click += new System.EventHandler(mnuEmptyHealthDeclaration_Click);
 
             //
             // mnuPrintoutLabels:
@@ -245,6 +250,7 @@ namespace OPUS.Main
             this.mnuPrintoutLabels.Name = "mnuPrintoutLabels";
             this.mnuPrintoutLabels.Size = new System.Drawing.Size(215, 22);
             this.mnuPrintoutLabels.Text = "Printout labels";
+            this.mnuPrintoutLabels.Click += new System.EventHandler(this.menuPrintoutLabels_Click);
             this.mnuPrintoutLabels.Visible = false;
 
             //
@@ -272,6 +278,7 @@ namespace OPUS.Main
             this.mnuPrintScreen.ShortcutKeys = Keys.S | Keys.Control;
             this.mnuPrintScreen.Size = new System.Drawing.Size(215, 22);
             this.mnuPrintScreen.Text = "Print Screen ";
+            this.mnuPrintScreen.Click += new System.EventHandler(this.mnuPrintScreen_Click);
             //
             // toolStripSeparator3
             //
@@ -433,12 +440,14 @@ namespace OPUS.Main
             this.mnuNotes.Name = "mnuNotes";
             this.mnuNotes.Size = new System.Drawing.Size(218, 22);
             this.mnuNotes.Text = "Notes";
+            this.mnuNotes.Click += new System.EventHandler(this.mnuNotes_Click);
             //
             // mnuHealthDeclaration2
             //
             this.mnuHealthDeclaration2.Name = "mnuHealthDeclaration2";
             this.mnuHealthDeclaration2.Size = new System.Drawing.Size(218, 22);
             this.mnuHealthDeclaration2.Text = "Health Declaration";
+            this.mnuHealthDeclaration2.Click += new System.EventHandler(this.mnuHealthDeclaration2_Click);
             //
             // mnuDeletedPeriodonticsCharts
             //
@@ -483,6 +492,7 @@ namespace OPUS.Main
             this.mnuArchiveList.ShortcutKeys = Keys.L | Keys.Control;
             this.mnuArchiveList.Size = new System.Drawing.Size(238, 22);
             this.mnuArchiveList.Text = "Archive listing";
+            this.mnuArchiveList.Click += new System.EventHandler(this.mnuArchiveList_Click);
             // 
             // menuWatchList
             // 
@@ -562,6 +572,7 @@ namespace OPUS.Main
             mnuDRStatistic.Name = "mnuDRStatistic";
             mnuDRStatistic.Size = new System.Drawing.Size(238, 22);
             mnuDRStatistic.Text = "Dental Record Statistics";
+            mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
             // 
             // mnuPatientStatistics
             // 
@@ -591,6 +602,7 @@ namespace OPUS.Main
             mnuSNOMED.Size = new System.Drawing.Size(238, 22);
             mnuSNOMED.Text = "SNOMED";
             mnuSNOMED.Visible = false;
+            mnuSNOMED.Click += new System.EventHandler(this.mnuSNOMED_Click);
             //
             // mnuAppointmentStatistics
             //
@@ -638,6 +650,7 @@ namespace OPUS.Main
             mnuSubscription.Size = new System.Drawing.Size(238, 22);
             mnuSubscription.Text = "Subscription";
             mnuSubscription.Visible = false;
+            mnuSubscription.Click += new System.EventHandler(mnuSubscription_Click);
             // 
             // mnuChildrensDentalCare
             // 
@@ -659,6 +672,7 @@ namespace OPUS.Main
             mnuRefEpi.Name = "mnuRefEpi";
             mnuRefEpi.Size = new System.Drawing.Size(238, 22);
             mnuRefEpi.Text = "Referrals/Epicrises";
+            mnuRefEpi.Click += new System.EventHandler(mnuRefEpi_Click);
             // 
             // mnuTannlegevakt
             // 
@@ -780,6 +794,7 @@ namespace OPUS.Main
             this.mnuAutomaticRecall.Name = "mnuAutomaticRecall";
             this.mnuAutomaticRecall.Size = new Size(214, 22);
             this.mnuAutomaticRecall.Text = "Automatic Recall";
+            this.mnuAutomaticRecall.Click += new System.EventHandler(this.mnuAutomaticRecall_Click);
             //
             // mnuSendSMS2
             //
@@ -794,6 +809,7 @@ namespace OPUS.Main
             this.mnuWordProcessor.Name = "mnuWordProcessor";
             this.mnuWordProcessor.Size = new Size(214, 22);
             this.mnuWordProcessor.Text = "Word Processor";
+            this.mnuWordProcessor.Click += new System.EventHandler(this.mnuWordProcessor_Click);
             //
             // mnuOpusMessenger
             //
@@ -808,6 +824,7 @@ namespace OPUS.Main
             this.mnuAccountingSoftware.Name = "mnuAccountingSoftware";
             this.mnuAccountingSoftware.Size = new Size(214, 22);
             this.mnuAccountingSoftware.Text = "Accounting Software";
+            this.mnuAccountingSoftware.Click += new System.EventHandler(mnuAccountingSoftware_Click);
             //
             // menuCorrection
             //
@@ -827,6 +844,7 @@ namespace OPUS.Main
             this.mnuDigitalImaging.Name = "mnuDigitalImaging";
             this.mnuDigitalImaging.Size = new Size(214, 22);
             this.mnuDigitalImaging.Text = "Digital I&maging";
+            this.mnuDigitalImaging.Click += new System.EventHandler(mnuDigitalImaging_Click);
             //
             // mnuCtakt
             //
@@ -850,6 +868,7 @@ namespace OPUS.Main
             this.mnuDentiGroup2.Size = new Size(214, 22);
             this.mnuDentiGroup2.Text = "DentiGro&up";
             this.mnuDentiGroup2.Visible = false;
+            this.mnuDentiGroup2.Click += new System.EventHandler(mnuDentiGroup2_Click);
             //
             // mnuAnnouncement
             //
@@ -925,12 +944,14 @@ namespace OPUS.Main
             this.mnuUserManager.Name = "mnuUserManager";
             this.mnuUserManager.Size = new Size(171, 22);
             this.mnuUserManager.Text = "Users";
+            this.mnuUserManager.Click += new System.EventHandler(mnuUserManager_Click);
             //
             // mnuUserGroupManager
             //
             this.mnuUserGroupManager.Name = "mnuUserGroupManager";
             this.mnuUserGroupManager.Size = new Size(171, 22);
             this.mnuUserGroupManager.Text = "User Groups";
+            this.mnuUserGroupManager.Click += new System.EventHandler(mnuUserGroupManager_Click);
             // 
             // userPKILoginListToolStripMenuItem
             // 
@@ -1011,6 +1032,7 @@ namespace OPUS.Main
             this.mnuPreblock.Name = "mnuPreblock";
             this.mnuPreblock.Size = new Size(251, 22);
             this.mnuPreblock.Text = "Preblock";
+            this.mnuPreblock.Click += new System.EventHandler(mnuPreblock_Click);
             //
             // mnuPredefinedBookings
             //
@@ -1087,12 +1109,14 @@ namespace OPUS.Main
             this.mnuDentalRecordSettings.Size = new Size(239, 22);
             this.mnuDentalRecordSettings.Text = "Dental record settings";
             this.mnuDentalRecordSettings.Visible = false;
+            this.mnuDentalRecordSettings.Click += new System.EventHandler(mnuDentalRecordSettings_Click);
             //
             // mnuPatientCategories
             //
             this.mnuPatientCategories.Name = "mnuPatientCategories";
             this.mnuPatientCategories.Size = new Size(239, 22);
             this.mnuPatientCategories.Text = "Patient categories";
+            this.mnuPatientCategories.Click += new System.EventHandler(mnuPatientCategories_Click);
             //
             // mnuDiscountGroups
             //
@@ -1105,6 +1129,7 @@ namespace OPUS.Main
             this.mnuPatientMedicines.Name = "mnuPatientMedicines";
             this.mnuPatientMedicines.Size = new Size(239, 22);
             this.mnuPatientMedicines.Text = "Patient medicines";
+            this.mnuPatientMedicines.Click += new System.EventHandler(mnuPatientMedicines_Click);
             //
             // mnuPrescriptionLists
             //
@@ -1117,6 +1142,7 @@ namespace OPUS.Main
             this.mnuReportTexts.Name = "mnuReportTexts";
             this.mnuReportTexts.Size = new Size(239, 22);
             this.mnuReportTexts.Text = "Printout texts";
+            this.mnuReportTexts.Click += new System.EventHandler(mnuReportTexts_Click);
             //
             // mnuHealthID
             //
@@ -1191,6 +1217,7 @@ namespace OPUS.Main
             this.mnuDBManager.Size = new Size(239, 22);
             this.mnuDBManager.Text = "DBManager";
             this.mnuDBManager.Visible = false;
+            this.mnuDBManager.Click += new System.EventHandler(this.mnuDBManager_Click);
             //
             // mnuLicense
             //

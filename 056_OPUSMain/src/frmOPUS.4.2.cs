@@ -937,6 +937,174 @@ namespace OPUS.Main
         {
             OpenPeriodontal(true);
         }
+
+        private void mnuSubscription_Click(object sender, EventArgs e)
+        {
+            OpenSESubscription();
+        }
+
+        private void mnuNotes_Click(object sender, EventArgs e)
+        {
+            OpenPatientNotepad();
+        }
+
+        /// <summary>
+        /// Opens the dental record of the customer with the given customer number.
+        /// </summary>
+        private void OpenFKRecord(int customerNo)
+        {
+            OpusGlobal objGlobal = OpusGlobal.Instance();
+            DataSet dtCustAll = objGlobal.MainWebService.GetCustomerByCustomerNo(customerNo);
+
+            if (dtCustAll.Tables["Customer"].Rows.Count != 0)
+            {
+                // Only the first returned row is used.
+                DataRow patrow = dtCustAll.Tables["Customer"].Rows[0];
+                int iOldActorID = objGlobal.ActiveCustomer.ActorID;
+                int iNewActorID = (int)patrow["ActorID"];
+
+                if (iNewActorID != iOldActorID)
+                    objGlobal.ChangeActiveCustomer(this, ActorType.Customer65Plus, iNewActorID, false, false, false, false);
+
+                Original.Journal objJournal = (Original.Journal)GetOpenedForm(typeof(Original.Journal));
+                if (objJournal == null)
+                {
+                    this.OpenDentalRecord(false, BusinessLogic.Enums.ElderixJournalFunction.View, -1, new Guid(), -1);
+                }
+                else
+                {
+                    objJournal.BringToFront();
+                }
+            }
+        }
+
+        private void mnuHealthDeclaration1_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenHealth();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+                // Besides HandleError, the message and stack trace are also shown directly to the
+                // user.
+                UserMessage.ShowError(exc.Message + "\n" + exc.StackTrace);
+            }
+        }
+
+        private void mnuDentalRecord1_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenDentalRecord(false, BusinessLogic.Enums.ElderixJournalFunction.View, -1, new Guid(), -1);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuFKRecord_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenFKRecord(-32000);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuFKRecord65_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                OpenFKRecord(-32001);
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuDentalRecordSetup_Click(object sender, EventArgs e)
+        {
+            OpenSetupEmpDentalRecord();
+        }
+
+        private void mnuHealthDeclaration2_Click(object sender, System.EventArgs e)
+        {
+            OpenPatientToothHealth();
+        }
+
+        private void mnuPatientCategories_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.OpenPatientCategories();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void mnuPatientMedicines_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.OpenPatientMedicines();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        /// <summary>
+        /// IsOpusClosing guards against running the save and logout sequence twice. It is set
+        /// before the work starts, and is reset only if the user cancels, so a later close attempt
+        /// runs the checks again.
+        /// </summary>
+        private void frmOPUS_FormClosing(object sender, FormClosingEventArgs e)
+        {
+            if (!_objGlobal.IsOpusClosing)
+            {
+                _objGlobal.IsOpusClosing = true;
+                // User settings are saved before the e-prescription check, so they are kept even
+                // if the close is later cancelled.
+                SaveSettings();
+
+                // Window state and logout apply only when someone is logged in.
+                if (_objGlobal.LoginInfo != null)
+                {
+                    SaveWindowState();
+                }
+
+                if (_objGlobal.LoginInfo != null)
+                {
+                    if (OkToCloseEPrescription())
+                    {
+                        Logout(true, false, false);
+                    }
+                    else
+                    {
+                        // Cancelling the close keeps the application open so the user can deal
+                        // with the unresolved prescription tasks that OkToCloseEPrescription has
+                        // just opened.
+                        e.Cancel = true;
+                        _objGlobal.IsOpusClosing = false;
+                        return;
+                    }
+                }
+            }
+
+            // Runs on every close that goes ahead, including one that arrives after IsOpusClosing
+            // was already set. It is not reached when the close is cancelled above.
+            EprescriptionClose();
+        }
     }
 
 }

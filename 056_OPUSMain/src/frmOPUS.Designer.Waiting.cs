@@ -13,22 +13,12 @@ namespace OPUS.Main
             this.mnuPersDataActPrOut.Click += new System.EventHandler(this.mnuPersDataActPrOut_Click);
             // line 473
             this.menuFile.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 497
-            this.mnuLogOut.Click += new System.EventHandler(this.mnuLogout_Click);
-            // line 509
-            this.mnuHealthDeclaration1.Click += new System.EventHandler(this.mnuHealthDeclaration1_Click);
-            // line 515
-            this.mnuDentalRecord1.Click += new System.EventHandler(this.mnuDentalRecord1_Click);
             // line 557
             this.menuArchive.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 575
-            this.mnuToday.Click += new System.EventHandler(this.mnuToday_Click);
             // line 611
             this.menuAccounting.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 657
             this.menuAutomaticEntryOfPayments.DropDownOpening += new System.EventHandler(this.menuAutomaticEntryOfPayments_DropDownOpening);
-            // line 723
-            this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // line 728
             this.mnuPatientBalanceReport.Click += new System.EventHandler(this.mnuPatientBalanceReport_Click);
             // line 746
@@ -37,8 +27,6 @@ namespace OPUS.Main
             this.mnuReprintReconciliation.Click += new System.EventHandler(this.mnuReprintReconciliation_Click);
             // line 760
             this.mnuInitialBalance.Click += new System.EventHandler(this.menuInitialBalance_Click);
-            // line 765
-            this.mnuCalculator.Click += new System.EventHandler(this.mnuCalculator_Click);
             // line 780
             this.mnuInitialComp2008.Click += new System.EventHandler(this.mnuInitialComp2008_Click);
             // line 786
@@ -53,10 +41,6 @@ namespace OPUS.Main
             this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
             // line 823
             this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
-            // line 835
-            this.mnuFKRecord.Click += new System.EventHandler(this.mnuFKRecord_Click);
-            // line 841
-            this.mnuFKRecord65.Click += new System.EventHandler(this.mnuFKRecord65_Click);
             // line 847
             this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
             // line 853
@@ -71,8 +55,6 @@ namespace OPUS.Main
             this.mnuEreceptNorwayStartPatient.Click += new System.EventHandler(this.mnuEreceptNorwayStartPatient_Click);
             // line 924
             this.mnuEreceptNorwayStartInbox.Click += new System.EventHandler(this.mnuEreceptNorwayStartInbox_Click);
-            // line 964
-            this.mnuCostEstimate.Click += new System.EventHandler(this.mnuCostEstimate_Click);
             // line 969
             this.mnuDentalRecord2.Click += new System.EventHandler(this.mnuDentalRecord2_Click);
             // line 975
@@ -82,20 +64,12 @@ namespace OPUS.Main
         // frmOPUS.3.Designer.cs
         private void WaitingHandlers_frmOPUS_3_Designer_cs()
         {
-            // line 25
-            mnuStonadBidrag.Click += new System.EventHandler(mnuStonadBidrag_Click);
-            // line 32
-            mnuYrkesskade.Click += new System.EventHandler(mnuYrkesskade_Click);
             // line 39
             mnuSkjemaTandbhdl.Click += new System.EventHandler(mnuSkjemaTandbhdl_Click);
             // line 46
             mnuSkjemaTandbhdl08.Click += new System.EventHandler(mnuSkjemaTandbhdl08_Click);
-            // line 53
-            mnuSkjemaTandbhdl09.Click += new System.EventHandler(mnuSkjemaTandbhdl09_Click);
             // line 60
             mnuSkjemaTandbhdl13.Click += new System.EventHandler(mnuSkjemaTandbhdl13_Click);
-            // line 67
-            mnuSkjemaTandbhdl14.Click += new System.EventHandler(this.mnuSkjemaTandbhdl14_Click);
             // line 74
             mnuSkjemaTandbhdl15.Click += new System.EventHandler(mnuSkjemaTandbhdl15_Click);
             // line 81
@@ -144,12 +118,6 @@ namespace OPUS.Main
             mnuSamleregningTrygdekontor22.Click += new System.EventHandler(mnuSamleregningTrygdekontor22_Click);
             // line 236
             mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
-            // line 272
-            mnuEmptyHealthDeclaration.Click += new System.EventHandler(mnuEmptyHealthDeclaration_Click);
-            // line 281
-            this.mnuPrintoutLabels.Click += new System.EventHandler(this.menuPrintoutLabels_Click);
-            // line 308
-            this.mnuPrintScreen.Click += new System.EventHandler(this.mnuPrintScreen_Click);
             // line 339
             this.mnuIcelandInjuryCertificate.Click += new System.EventHandler(this.mnuIcelandInjuryCertificate_Click);
             // line 346
@@ -176,26 +144,12 @@ namespace OPUS.Main
             this.mnuRecallData.Click += new System.EventHandler(this._cmdRecall_Click);
             // line 462
             this.mnuPatientWaitingList.Click += new System.EventHandler(this.mnuPatientWaitingList_Click);
-            // line 483
-            this.mnuNotes.Click += new System.EventHandler(this.mnuNotes_Click);
-            // line 490
-            this.mnuHealthDeclaration2.Click += new System.EventHandler(this.mnuHealthDeclaration2_Click);
             // line 512
             this.mnuPatientLockDentalRecord.Click += new System.EventHandler(this.mnuPatientLockDentalRecord_Click);
             // line 529
             menuReports.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 537
-            this.mnuArchiveList.Click += new System.EventHandler(this.mnuArchiveList_Click);
-            // line 617
-            mnuDRStatistic.Click += new System.EventHandler(this.mnuDRStatistic_Click);
-            // line 647
-            mnuSNOMED.Click += new System.EventHandler(this.mnuSNOMED_Click);
             // line 661
             mnuPivotReports.Click += new System.EventHandler(pivotReportsToolStripMenuItem_Click);
-            // line 696
-            mnuSubscription.Click += new System.EventHandler(mnuSubscription_Click);
-            // line 718
-            mnuRefEpi.Click += new System.EventHandler(mnuRefEpi_Click);
             // line 739
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
             // line 792
@@ -204,18 +158,8 @@ namespace OPUS.Main
             this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
             // line 836
             this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 843
-            this.mnuAutomaticRecall.Click += new System.EventHandler(this.mnuAutomaticRecall_Click);
-            // line 858
-            this.mnuWordProcessor.Click += new System.EventHandler(this.mnuWordProcessor_Click);
-            // line 873
-            this.mnuAccountingSoftware.Click += new System.EventHandler(mnuAccountingSoftware_Click);
             // line 887
             this.mnuPatient.Click += new System.EventHandler(mnuPatient_Click);
-            // line 894
-            this.mnuDigitalImaging.Click += new System.EventHandler(mnuDigitalImaging_Click);
-            // line 918
-            this.mnuDentiGroup2.Click += new System.EventHandler(mnuDentiGroup2_Click);
             // line 940
             this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
             // line 949
@@ -226,42 +170,26 @@ namespace OPUS.Main
             this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
             // line 985
             this.mnuServiceFunctions.Click += new System.EventHandler(mnuServiceFunctions_Click);
-            // line 999
-            this.mnuUserManager.Click += new System.EventHandler(mnuUserManager_Click);
-            // line 1006
-            this.mnuUserGroupManager.Click += new System.EventHandler(mnuUserGroupManager_Click);
             // line 1033
             this.mnuPredefinedRecordTexts.Click += new System.EventHandler(mnuPredefinedRecordTexts_Click);
             // line 1047
             this.mnuPredefinedMacros.Click += new System.EventHandler(mnuEditMacros_Click);
             // line 1076
             this.mnuPlannerAll.Click += new System.EventHandler(mnuPlannerAll_Click);
-            // line 1090
-            this.mnuPreblock.Click += new System.EventHandler(mnuPreblock_Click);
             // line 1097
             this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
             // line 1104
             this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
             // line 1147
             this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
-            // line 1170
-            this.mnuDentalRecordSettings.Click += new System.EventHandler(mnuDentalRecordSettings_Click);
-            // line 1177
-            this.mnuPatientCategories.Click += new System.EventHandler(mnuPatientCategories_Click);
             // line 1184
             this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
-            // line 1191
-            this.mnuPatientMedicines.Click += new System.EventHandler(mnuPatientMedicines_Click);
             // line 1198
             this.mnuPrescriptionLists.Click += new System.EventHandler(mnuPrescriptionLists_Click);
-            // line 1205
-            this.mnuReportTexts.Click += new System.EventHandler(mnuReportTexts_Click);
             // line 1213
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
-            // line 1282
-            this.mnuDBManager.Click += new System.EventHandler(this.mnuDBManager_Click);
             // line 1290
             this.mnuLicense.Click += new System.EventHandler(mnuLicense_Click);
             // line 1297
@@ -285,26 +213,14 @@ namespace OPUS.Main
         // frmOPUS.4.Designer.cs
         private void WaitingHandlers_frmOPUS_4_Designer_cs()
         {
-            // line 13
-            this._cmdCash.Click += new System.EventHandler(this._cmdCash_Click);
-            // line 31
-            this._cmdInvoice.Click += new System.EventHandler(this._cmdInvoice_Click);
             // line 49
             this._cmdEconomy.EnabledChanged += new System.EventHandler(this._cmdEconomy_EnabledChanged);
-            // line 50
-            this._cmdEconomy.Click += new System.EventHandler(this._cmdEconomy_Click);
-            // line 68
-            this._cmdPayment.Click += new System.EventHandler(this._cmdPayment_Click);
-            // line 158
-            this._cmdCard.Click += new System.EventHandler(this._cmdCard_Click);
             // line 382
             this.cmdRestoreForm.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // line 406
             this.restoreDownToolStripMenuItem.Click += new System.EventHandler(this.RestoreDown_ToolStripMenuItem_Click);
             // line 413
             this.maximizeToolStripMenuItem.Click += new System.EventHandler(this.maximizeToolStripMenuItem_Click);
-            // line 589
-            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmOPUS_FormClosing);
             // line 592
             this.Paint += new System.Windows.Forms.PaintEventHandler(this.frmOPUS_Paint);
             // line 593

@@ -64,7 +64,15 @@ namespace OPUS.Main
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
             _objGlobal.CheckBusinessPassword = OpusGlobal_CheckBusinessPassword;
+            _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
+            _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
+            _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
+            _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
+            _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
+            _objGlobal.ActiveUserRefreshed += OpusGlobal_ActiveUserRefreshed;
+            _objGlobal.ActiveBusinessRefreshed += OpusGlobal_ActiveBusinessRefreshed;
 
+            WireToolBar();
             SetPermissions();
             Translate();
         }
@@ -111,6 +119,7 @@ namespace OPUS.Main
             SetUp(this.mnuPlannerEmployee, "mnuPlannerEmployee", "Planner - provider");
             SetUp(this.mnuSchema, "mnuSchema", "Schema");
             SetUp(this.mnuRecallSettingsToolStripMenuItem, "mnuRecallSettingsToolStripMenuItem", "Recall settings");
+            this.mnuRecallSettingsToolStripMenuItem.Click += new EventHandler(this.mnuRecallSettingsToolStripMenuItem_Click);
             this.menuOptActiveEmployee.DropDownItems.AddRange(new ToolStripItem[] {
             this.mnuActiveProvInfo, this.menuOptActiveEmployeeAppointmentbook, this.mnuDentalRecordSetup, this.mnuPreDefDentalContract,
             this.mnuPrescriptionListsOwn, this.mnuPrintoutTextsPerBusiness, this.mnuSMSInfo, this.mnuSMSSetting, this.mnuSMSMultipleAppointments,
@@ -118,7 +127,9 @@ namespace OPUS.Main
             this.mnuEmailSettings, this.mnuExternalServicesThisProvider, this.mnuArrivalRegister2 });
             SetUp(this.menuOptActiveEmployee, "menuOptActiveEmployee", "Options - Active provider");
             SetUp(this.mnuActiveProvInfo, "mnuActiveProvInfo", "Provider info");
+            this.mnuActiveProvInfo.Click += new EventHandler(this.mnuActiveProvInfo_Click);
             SetUp(this.mnuDentalRecordSetup, "mnuDentalRecordSetup", "Dental record");
+            this.mnuDentalRecordSetup.Click += new EventHandler(this.mnuDentalRecordSetup_Click);
             SetUp(this.mnuPreDefDentalContract, "mnuPreDefDentalContract", "Predefined dental contracts");
             this.mnuPreDefDentalContract.Click += new EventHandler(this.mnuPreDefDentalContract_Click);
             SetUp(this.mnuPrescriptionListsOwn, "mnuPrescriptionListsOwn", "Prescription lists");
@@ -136,6 +147,7 @@ namespace OPUS.Main
             this.mnuEmployeePassword.Click += new EventHandler(this.mnuEmployeePassword_Click);
             SetUp(this.mnuAccountingSoftware1, "mnuAccountingSoftware1", "Accounting software");
             SetUp(this.mnuEmailSettings, "mnuEmailSettings", "E-mail settings");
+            this.mnuEmailSettings.Click += new EventHandler(this.mnuEmailSettings_Click);
             SetUp(this.mnuExternalServicesThisProvider, "mnuExternalServicesThisProvider", "External services");
             SetUp(this.mnuArrivalRegister2, "mnuArrivalRegister2", "Arrival register");
             this.mnuArrivalRegister2.Click += new EventHandler(this.mnuArrivalRegister2_Click);
@@ -148,6 +160,7 @@ namespace OPUS.Main
             SetUp(this.mnuGeneral, "mnuGeneral", "General");
             this.mnuGeneral.Click += new EventHandler(this.mnuGeneral_Click);
             SetUp(this.mnuOptAppointmentBook, "mnuOptAppointmentBook", "Appointment book");
+            this.mnuOptAppointmentBook.Click += new EventHandler(this.mnuOptAppointmentBook_Click);
             SetUp(this.mnuDigtalImgSoftw, "mnuDigtalImgSoftw", "Digital imaging software");
             this.mnuDigtalImgSoftw.Click += new EventHandler(this.mnuDigtalImgSoftw_Click);
             SetUp(this.mnuAccountingSoftw, "mnuAccountingSoftw", "Accounting software");
@@ -182,6 +195,7 @@ namespace OPUS.Main
             SetUp(this.mnuActiveCompanyInfo, "mnuActiveCompanyInfo", "Enterprise info");
             SetUp(this.mnuOptionsThisCompany, "mnuOptionsThisCompany", "Options");
             SetUp(this.mnuTreatmentGroups, "mnuTreatmentGroups", "Treatment groups");
+            this.mnuTreatmentGroups.Click += new EventHandler(this.mnuTreatmentGroups_Click);
             SetUp(this.mnuActiveEnterpriseTreatmentGroups, "mnuActiveEnterpriseTreatmentGroups", "Treatment groups of the enterprise");
             SetUp(this.mnuDentalRecordTexts, "mnuDentalRecordTexts", "Dental record texts");
             SetUp(this.mnuAppmtsRecallSetup2, "mnuAppmtsRecallSetup2", "Appointments and recall");
@@ -195,6 +209,8 @@ namespace OPUS.Main
             this.mnuALVENIA.Visible = false;
             SetUp(this.mnuAlveniaStatusSearch, "mnuAlveniaStatusSearch", "Status search");
             SetUp(this.mnuAlveniaPatientStatus, "mnuAlveniaPatientStatus", "Patient status");
+            this.mnuAlveniaStatusSearch.Click += new EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
+            this.mnuAlveniaPatientStatus.Click += new EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
             SetUp(this.mnuAlveniaTreatmentGroups, "mnuAlveniaTreatmentGroups", "Treatment groups");
             this.mnuAlveniaTreatmentGroups.Click += new EventHandler(this.mnuAlveniaTreatmentGroupsToolStripMenuItem_Click);
             SetUp(this.mnuAlveniaNewEmployee, "mnuAlveniaNewEmployee", "New provider");
@@ -240,6 +256,7 @@ namespace OPUS.Main
             this.mnuFBDOnline.Click += new EventHandler(this.mnuFBDOnline_Click);
             this.toolStripSeparator13.Name = "toolStripSeparator13";
             SetUp(this.mnuAbout, "mnuAbout", "About");
+            this.mnuAbout.Click += new EventHandler(this.mnuAbout_Click);
 
             // menuOpusWeb, menuSFM
             SetUp(this.menuOpusWeb, "menuOpusWeb", "OpusWeb");
@@ -260,6 +277,10 @@ namespace OPUS.Main
                 noteButtons[i].AutoSize = true;
                 noteButtons[i].Visible = false;
             }
+            this.cmdNBNote.Click += new EventHandler(this.cmdNBNote_Click);
+            // Patient > Status and Klinikk > Status search: the patient's status and the status search, as ALVENIA's items
+            this.mnuStatus.Click += new EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
+            this.menuItem3.Click += new EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
             this.flowLayoutPanel1.Name = "flowLayoutPanel1";
             this.flowLayoutPanel1.Controls.AddRange(noteButtons);
             this.cmdBusiness.Name = "cmdBusiness";

@@ -275,7 +275,9 @@ namespace OPUS.UI.General
 		BillPrinterStandardA4 = Invoice, BillPrinterStandardA5 = Receipt, Samlingsrakning = GatheredInvoice,
 		SPurringReport = Invoice, PurrePrint = Invoice, IsPayBill = Invoice, PrintTestRejected = Invoice,
 		PrintOriginalTestRejectedIfAlreadyPrinted = Invoice, VisiblePrinting = Invoice, Prompt = PrintPreview,
-		ReReport = Standard, Setup = Standard, GENERAL = Standard
+		ReReport = Standard, Setup = Standard, GENERAL = Standard,
+		// 056's archive list prints its list on A4.
+		ArchiveA4 = List
 	}
 
 	/// <summary>

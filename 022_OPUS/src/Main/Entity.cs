@@ -804,6 +804,13 @@ namespace OPUS.Main
         fTreatment_EditDiscount = Economy_ManualDiscount,
         // 007's frmSpectra (the Spectracard terminal dialog, s8-economy) ties its buttons to Faktura: the invoice entity (Invoice)
         // under its Norwegian name.
-        Faktura = Invoice
+        Faktura = Invoice,
+        // 056's archive list ties its buttons to these: the archive-listing entities 070 OpusDBPredef seeds (automatic
+        // recall, merge addresses, e-mail, SMS); its export as its print and Excel buttons (the archive list).
+        RecallRegistering = BookOrReccall_AutomaticReccall,
+        ArchiveListMergeAddress = Application_MergeAddresses,
+        ArchiveListSendEmail = BookOrRecall_EMail,
+        ArchiveListSendSMS = BookOrRecall_SMS,
+        ArchiveListExport = ArchiveList
     }
 }

@@ -274,7 +274,9 @@ namespace OPUS.Main
         // code's letter) have no value in the first commit: new, the next unused numbers.
         PublicDentalService = PublicSector,
         Care = 16,
-        Vokenbarnehage = 17
+        Vokenbarnehage = 17,
+        // 056's archive list shows its "D-letter" menu in this type; no value in the first commit: new, the next unused number.
+        AccountingProgram = 18
     }
 
     [Serializable]
@@ -355,7 +357,10 @@ namespace OPUS.Main
         Tannlege = Dentist,
         // 007's modFaktura.GenerateReportTextQuery (s8-economy) takes the company's own report texts in Norwegian in this minor
         // type, the rule rptTilbud keeps for TannlegeOPUS: the same type.
-        OPUSKunde = TannlegeOPUS
+        OPUSKunde = TannlegeOPUS,
+        // 056's archive list shows the queue categories and levels (its query's "university" filter) in these types.
+        KeyPort = University,
+        DentalProgram = University
     }
 
     [Serializable]
@@ -404,7 +409,22 @@ namespace OPUS.Main
         FKSystem = 8,
         StarterSystem = 16,
         TSSystem = 32,
-        ASystem = 64
+        ASystem = 64,
+        // 056's archive list shows its orthodontic filters with this module.
+        Orthodontia = DentalOrtho
+    }
+
+    /// <summary>
+    /// Written from its readers: the initial-balance menus of 056's main window hand 018's UIDental.OpenInitialBalance one
+    /// of these, which 007's Service.OpenInitialBalance passes on as the classic Balanse form's load type (a Short). The
+    /// Balanse form's own load types 3 (saved at once in Swedish) and 5 (the due date) are named by its callers; no file
+    /// gives these, so they take the next free values after 5.
+    /// </summary>
+    public enum BalanceLoadType : short
+    {
+        TVR2008 = 6,
+        InheritedBalance2 = 7,
+        ForTVR2008 = 8
     }
 
     public enum OpusWindowType
@@ -611,6 +631,11 @@ namespace OPUS.Main
         // 007's frmRptTHD asks Page1 of Statistics and PasswordConfiguration (its child-2011 and lag-by-clinic tabs): a page's
         // single right, Yes (every bit of the short is taken).
         Page1 = Yes,
+        // 056's archive list: its buttons' entities are seeded (070 OpusDBPredef) as yes-rights, the automatic recall as
+        // own/all.
+        InstallBySite = Yes,
+        InstallByOwn = Own,
+        Install = All,
         // 007's frm_StatusSok (s7-O) shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
         VIEW_DETAILPROTECTEDADDRESS = View_Protected
     }
