@@ -12,29 +12,15 @@ namespace OPUS.UI.Scheduler
         private void WireFormWaiting()
         {
             frmScheduler f = frmScheduler;
-            f.ToolBar_ButtonClick += ToolBar_ButtonClick;
-            f.RepeatPreBlock += RepeatPreBlock;
-            f.OpenNewBooking += OpenNewBooking;
             f.ButtonPlanner_Click += ButtonPlanner_Click;
             f.ActivatePatient += ActivatePatient;
-            f.GridSelectionChanged += GridSelectionChanged;
-            f.DoubleClickInGridArea += DoubleClickInGridArea;
-            f.CreateOrDeleteThankYouForVisitingSms += CreateOrDeleteThankYouForVisitingSms;
             f.EditPreDef += EditPreDef_Click;
             f.PrintAbsentee += PrintAbsentee;
-            f.SearchFreeBlock += SearchFreeBlock;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
-            f.WaitingList_InitializeRow += gridWaitingList_InitializeRow;
-            f.WaitingList_MouseDown += gridWaitingList_MouseDown;
             f.RepeatWeek += cmdRepeatWeek;
-            f.DeleteWeek += cmdDeleteWeek;
-            f.SendSMSReminder += mnuSendSMSReminder_Click;
-            f.SendSMS += mnuSendSMS_Click;
-            OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
             OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
             frmScheduler.Closed += delegate
             {
-                OpusGlobal.Instance().ActiveCustomerChanged -= ActorChanged;
                 OpusGlobal.Instance().RefreshSchedulerForms -= opusGlobal_RefreshSchedulerForms;
             };
         }

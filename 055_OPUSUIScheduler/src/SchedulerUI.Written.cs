@@ -181,12 +181,26 @@ namespace OPUS.UI.Scheduler
             f.MoveAllClinic += MoveAllClinic;
             f.Repeat += Repeat;
             f.RepeatNotWeekend += RepeatNotWeekend;
+            f.ToolBar_ButtonClick += ToolBar_ButtonClick;
+            f.RepeatPreBlock += RepeatPreBlock;
+            f.OpenNewBooking += OpenNewBooking;
+            f.GridSelectionChanged += GridSelectionChanged;
+            f.DoubleClickInGridArea += DoubleClickInGridArea;
+            f.CreateOrDeleteThankYouForVisitingSms += CreateOrDeleteThankYouForVisitingSms;
+            f.SearchFreeBlock += SearchFreeBlock;
+            f.WaitingList_InitializeRow += gridWaitingList_InitializeRow;
+            f.WaitingList_MouseDown += gridWaitingList_MouseDown;
+            f.DeleteWeek += cmdDeleteWeek;
+            f.SendSMSReminder += mnuSendSMSReminder_Click;
+            f.SendSMS += mnuSendSMS_Click;
             _objUI.FindBooking += FindBooking;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
+            OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
             frmScheduler.Closed += delegate
             {
                 _objUI.FindBooking -= FindBooking;
                 OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
+                OpusGlobal.Instance().ActiveCustomerChanged -= ActorChanged;
             };
         }
 

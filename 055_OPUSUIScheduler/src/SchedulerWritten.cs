@@ -152,7 +152,16 @@ namespace OPUS.Main
         FallBack3 = 32,
         FallBack4 = 64,
         // SchedulerUI's moved-booking notices spell the SMS flag this way.
-        SMS = Sms
+        SMS = Sms,
+        // SchedulerUI.GetDeliveryTypeDescription reads another version's states of each way (being printed/sent,
+        // done, the print verified); no SQL of the first commit sets them: new, the next bits.
+        PrintInProcess = 128,
+        PrintComplete = 256,
+        PrintVerfied = 512,
+        Email_In_Process = 1024,
+        Email_Complete = 2048,
+        SMS_In_Process = 4096,
+        SMS_Complete = 8192
     }
 }
 

@@ -1,5 +1,5 @@
-// Written from their callers (SchedulerUI's DeletePreblock_Click and DeletePreblockSerie_Click, the preblock menu of the
-// book): deleting one preblock, or the series it belongs to.
+// Written from their callers (SchedulerUI's DeletePreblock_Click, DeletePreblockSerie_Click and RepeatPreBlock, the
+// preblock menu of the book): deleting one preblock, or the series it belongs to; repeating it.
 using System.Data;
 using System.Windows.Forms;
 using OPUS.Data.Scheduler;
@@ -9,6 +9,15 @@ namespace OPUS.UI.Scheduler
 {
     public partial class UIScheduler
     {
+        /// <summary>
+        /// Repeats the preblock on the chosen weekdays of a period, as RepeatBooking repeats a booking: frmRepeatBooking
+        /// copies the preblock's row with its links (Parent_PreblockID the preblock) and saves the book's preblocks.
+        /// </summary>
+        internal void RepeatPreBlock(Form _parentForm, UIScheduler _objUI, PreBlock _preBlock)
+        {
+            new frmRepeatBooking(_parentForm, _objUI, _preBlock).ShowDialog();
+        }
+
         /// <summary>
         /// Deletes the preblock: its row of the book's fetched preblocks (or, when the book has not fetched it, its row
         /// fetched by ID) is deleted and saved, as DeleteWorkingHour deletes a work period; then the book is shown anew.

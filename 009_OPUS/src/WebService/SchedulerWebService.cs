@@ -1171,6 +1171,15 @@ namespace OPUS.WebService {
         }
 
         /// <summary>
+        /// GetGhostBookingDynamic in the form 055's SchedulerUI.GetWaitingList calls it (another version's parameter
+        /// showPatientAccompanyingPerson, false there): this version's procedure lists the patient's own entries only,
+        /// so the flag adds no rows.
+        /// </summary>
+        public DataSet GetGhostBookingDynamic(WaitingListDataSelection DS, int business_ID, int employee_ID, int patient_ID, bool onlyActivePatients = false, bool showPatientAccompanyingPerson = false) {
+            return GetGhostBookingDynamic(DS, business_ID, employee_ID, patient_ID, onlyActivePatients);
+        }
+
+        /// <summary>
         /// UpdateWaitingListNote
         /// </summary>
         /// <param name="ghostBookingID"></param>

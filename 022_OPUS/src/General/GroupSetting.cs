@@ -345,6 +345,11 @@ namespace OPUS.General
         case PlannerSettings.AutomaticallyUpdateSchedulerInterval:
           isValid = true;
           break;
+        case PlannerSettings.AutomaticAssignEmployeeResource:
+        case PlannerSettings.CreateBookingOnEmployeeWithNextPartsId:
+        case PlannerSettings.PlannerDoubleClickAppointment_JournalFields11:
+          isValid = true;
+          break;
         default:
           isValid = false;
           break;

@@ -198,7 +198,10 @@ namespace OPUS.Main
         // the top bit, which no other country or OpusBuild flag uses.
         NewZealand = int.MinValue,
         // 007's frmHenvList: the Spanish installations (Spanish above).
-        Spain = Spanish
+        Spain = Spanish,
+        // 055's SchedulerUI.ActorChanged ignores the message central's patient changes in Qatar; no value in the first
+        // commit: a new bit, free among the countries.
+        Qatar = 0x80000
     }
 
     [Serializable]

@@ -123,7 +123,11 @@ namespace OPUS.Main
         SMSonline = Active,
         // 055's SchedulerUI.SalesOfferSms: the SMS test's failing answer ("SMS service not defined or in error state"),
         // which 032's TestSMS gives as Blocked.
-        Error = Blocked
+        Error = Blocked,
+        // 055's SchedulerUI sends nothing when the SMS test finds no usable service ("SMS service not defined or in
+        // error state"): the test's failing answer.
+        NotExist = Blocked,
+        Untestet = Blocked
     }
 
     /// <summary>
@@ -203,7 +207,10 @@ namespace OPUS.Main
         FailureSendSMSToServer = SendError,
         FailureToSendSMSNoResend = Failed,
         WaitingResendOfSMS = Retries,
-        Waiting = Scheduled
+        Waiting = Scheduled,
+        // 055's SchedulerUI saves a message made from the booking menu to be sent, as a scheduled one.
+        Unsent = Scheduled,
+        SMSTobeSent = Scheduled
     }
 
     /// <summary>
@@ -284,7 +291,20 @@ namespace OPUS.Main
         SecondReminder = Reminder2,
         ThirdReminder = Reminder3,
         NewAppointment = Booking,
-        VoucherReminder = 20
+        VoucherReminder = 20,
+        // 055's SchedulerUI (the booking menu's SMS and reminders, the moved booking's messages) names the types after
+        // another version: the appointment reminder, the payment message, a message of no particular type, the
+        // confirmation and the patient's reminder are the types above; extra appointment information, the care
+        // contact, its reminder and the rebooking reminder stand nowhere in the first commit: new, the next numbers.
+        AppReminder = Reminder1,
+        AppInvoiceReminder = PaymentInfo,
+        NoPreference = General,
+        BookingConfirmationBySMS = BookingConfirmation,
+        PatientReminder = Reminder1,
+        AppointmentExtraInfo = 21,
+        CareContact = 22,
+        CareContactReminder = 23,
+        RebookingReminder = 24
     }
 
     [Serializable]

@@ -354,7 +354,16 @@ namespace OPUS.Main
         // PlannerSettUseBusiness.
         PrefUseBusinessOnWorkingHours = PlannerSettUseBusiness,
         // 055's SchedulerUI.HideControls: the week button of the working-hours view follows 070's setting 31 ("Show week button").
-        UseClassicWorkHoursView = ShowWeekButton
+        UseClassicWorkHoursView = ShowWeekButton,
+        // 055's SchedulerUI.OpenNewBooking: a booking on a resource takes its employee from the resource, without the
+        // warnings that the resource is not the employee's or lies in another clinic's working hours. No seed row or
+        // SQL of the first commit names it: the next unused number, seeded by 070's OpusDBPredef (row 440, off).
+        AutomaticAssignEmployeeResource = 63,
+        // 055's SchedulerUI (New Booking from the waiting-list panel) books the entry on its own responsible employee and
+        // clinic, and UIScheduler.ActivatePatient opens the patient's record with the activation from the book: new,
+        // the next unused numbers, seeded by 070's OpusDBPredef (rows 441, 442, off).
+        CreateBookingOnEmployeeWithNextPartsId = 64,
+        PlannerDoubleClickAppointment_JournalFields11 = 65
     }
 
     // The setting groups by name (the GroupCode of 070's Setting rows), as 055's frmToday asks for its group.

@@ -45,6 +45,13 @@ namespace OPUS.Main
         ActiveModified = ActiveWithHistory,
         // 055's UIScheduler.DeleteBooking: the booking in force, and the booking cancelled (kept for its history).
         BOOKING_OK = Active,
-        BOOKING_CANCELLED = Cancelled
+        BOOKING_CANCELLED = Cancelled,
+        // 055's SchedulerUI books a waiting-list entry (New Booking of the panel's menu) with the status of its list in
+        // another version; this version marks no list on a booking (the booking history keeps it): the booking in force.
+        waitinglist = Active,
+        tobecalled = Active,
+        sos = Active,
+        // 055's UIScheduler.CopyWeek copies no refused booking forward, as no absentee: the cancelled booking.
+        Denied = Cancelled
     }
 }

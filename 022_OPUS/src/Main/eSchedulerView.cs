@@ -38,6 +38,10 @@ namespace OPUS.Main
         WorkSchedule = WorkingHours,
         // 055's SchedulerUI.ToolBar_ButtonClick: the schema button's time-schema view, named beside SchedulerWorkingHours,
         // is the working-hours view (the schema batches' working periods).
-        SchedulerTimeschema = WorkingHours
+        SchedulerTimeschema = WorkingHours,
+        // 055's SchedulerUI.cmdRepeatWeek leaves another version's resource view for its column view while it copies
+        // the week; neither stands in this version (no form sets them): new.
+        Resource = 8,
+        Column = 9
     }
 }

@@ -36,6 +36,16 @@ namespace OPUS.Main
 		OpenHealth = 9, // new
         // 055's UIScheduler.DeleteBooking puts a booking the clinic cancelled back on the waiting list (to ask the
         // patient for a new time).
-        WAITING_RESURVEYQUESTION_CLINICCANCELLED = WaitingList
+        WAITING_RESURVEYQUESTION_CLINICCANCELLED = WaitingList,
+        // 055's SchedulerUI (the book's waiting-list panel and its New Booking menu) names the lists after another
+        // version: the absentee, cancelled, planned-treatment and call (quick call) lists, the waiting list and the
+        // to-be-called list (the quick call list); its emergency (sos) list stands nowhere: new, the next unused number.
+        AbsenceList = Absentee,
+        CancelledBookingList = Cancelled,
+        PlannedList = PlannedTreatment,
+        CallList = QuickCallSystem,
+        waitinglist = WaitingList,
+        tobecalled = QuickCallSystem,
+        sos = 10 // new
     };
 }

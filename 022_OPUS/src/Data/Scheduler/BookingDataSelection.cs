@@ -34,6 +34,12 @@ namespace OPUS.Data.Scheduler
         // 055's SchedulerUI.ToolBar_ButtonClick fetches the bookings to print with every table under this name.
         All = All_,
         // 055's frmAppointments opens a listed booking (ConvertDataToBookings) with the data the book loads its bookings with.
-        Breaktime_BookingTypeCode_DynamicData = All_
+        Breaktime_BookingTypeCode_DynamicData = All_,
+        // 055's SchedulerUI reads a booking's own row (Tables[0]) under this name; frmWatchList reads the absentee's
+        // booking with its treatments (the provided procedures and their notes, lnkBookingTreatment and Record).
+        SchedulerBooking = None,
+        GetBooking = None,
+        GetProvidedProcedure = Treatment,
+        GetTreatmentNote = Treatment
     }
 }

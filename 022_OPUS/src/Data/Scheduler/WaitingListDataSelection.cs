@@ -15,6 +15,9 @@ namespace OPUS.Data.Scheduler
         ExecuteOrder = 32,
         GhostBooking = 64,
         // 055's frmWatchList fetches everything the waiting-list fetcher can add ("ta fram allt med GetData").
-        GetData = Period | Appointments | Treatment | DentalRecord | BookingHistory | ExecuteOrder
+        GetData = Period | Appointments | Treatment | DentalRecord | BookingHistory | ExecuteOrder,
+        // 055's SchedulerUI.GetWaitingList (the book's waiting-list panel of the active patient, in the active clinic)
+        // names its selection after another version: the entries with their periods (its Pride column, band 1).
+        OnlyForProvidingResource = Period
     }
 }
