@@ -1,7 +1,6 @@
 // Left out: members that wait for what stands nowhere in the build; the project file names the reason.
 // Moved unchanged from SchedulerUI.5.cs; each member with its first error:
 //   public void ButtonPlanner_Click(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'OpenPlannerDialog' and no accessible extension method 'OpenPlannerDialog' accepting a first argument of type 'UIScheduler' could be found
-//   private void ActivatePatient(object sender, EventArgs e)  --  CS1061: 'UIScheduler' does not contain a definition for 'ActivatePatient' and no accessible extension method 'ActivatePatient' accepting a first argument of type 'UIScheduler' could be found
 using System;
 using System.Data;
 using System.Drawing;
@@ -29,19 +28,6 @@ namespace OPUS.UI.Scheduler
             // Planners are reloaded after the dialog because it may have added, renamed or removed
             // planners.
             IniPlanners();
-        }
-
-        /// <summary>
-        /// ActivatePatient
-        /// </summary>
-        private void ActivatePatient(object sender, EventArgs e)
-        {
-            // The selected slot is cast to Booking, so this handler expects a booking to be
-            // selected.
-            objUI.ActivatePatient(sender, (Booking)_selectedTimeSlot);
-            // de-select the booking
-            _appGrid.UnSelectBooking();
-            _appGrid.ResetBlocking();
         }
 
     }

@@ -1082,5 +1082,18 @@ namespace OPUS.UI.Scheduler
                 }
             }
         }
+
+        /// <summary>
+        /// ActivatePatient
+        /// </summary>
+        private void ActivatePatient(object sender, EventArgs e)
+        {
+            // The selected slot is cast to Booking, so this handler expects a booking to be
+            // selected.
+            objUI.ActivatePatient(sender, (Booking)_selectedTimeSlot);
+            // de-select the booking
+            _appGrid.UnSelectBooking();
+            _appGrid.ResetBlocking();
+        }
     }
 }

@@ -662,4 +662,53 @@ public partial class SchedulerUI : BaseUI
 			GetWaitingList();
 		}
 	}
+
+	private void cmdRepeatWeek(object sender, EventArgs e)
+	{
+		// In Resource view the method switches to Column view while it collects and copies, and
+		// restores Resource view afterwards. The restore only happens when this method made the
+		// switch.
+		bool switchedView = false;
+		if (frmScheduler.SchedulerView == eSchedulerView.Resource)
+		{
+			frmScheduler.SchedulerView = eSchedulerView.Column;
+			switchedView = true;
+		}
+		ArrayList arrayList = new ArrayList();
+		foreach (Column column in _appGrid.Columns)
+		{
+			foreach (WorkingHour workingHour in column.WorkingHours)
+			{
+				// Only saved items (ID above zero) that belong to the active employee are
+				// collected. Pre-blocks and time slots must also have been created in
+				// work-schedule mode.
+				if (workingHour.ID > 0 && workingHour.RespEmployeeID == OpusGlobal.Instance().ActiveEmployee.ActorID)
+				{
+					arrayList.Add(workingHour);
+				}
+			}
+			foreach (PreBlock preBlock in column.PreBlocks)
+			{
+				if (preBlock.ID > 0 && preBlock.CreatedInWorkScheduleMode && preBlock.RespEmployeeID == OpusGlobal.Instance().ActiveEmployee.ActorID)
+				{
+					arrayList.Add(preBlock);
+				}
+			}
+			foreach (TimeSlot item in (IEnumerable)column.Timeslots)
+			{
+				if (item.ID > 0 && item.CreatedInWorkScheduleMode && item.RespEmployeeID == OpusGlobal.Instance().ActiveEmployee.ActorID)
+				{
+					arrayList.Add(item);
+				}
+			}
+		}
+		// The dialog is modal, so the reload below runs after it closes.
+		new frmBookingDuration(arrayList, _objUI, frmScheduler.chkViewAllMyWorkHours.Checked).ShowDialog();
+		LoadSchemaBatch();
+		SetLastWorkPeriodInfo();
+		if (switchedView)
+		{
+			frmScheduler.SchedulerView = eSchedulerView.Resource;
+		}
+	}
 }

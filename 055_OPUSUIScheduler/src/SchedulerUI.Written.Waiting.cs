@@ -13,11 +13,9 @@ namespace OPUS.UI.Scheduler
         {
             frmScheduler f = frmScheduler;
             f.ButtonPlanner_Click += ButtonPlanner_Click;
-            f.ActivatePatient += ActivatePatient;
             f.EditPreDef += EditPreDef_Click;
             f.PrintAbsentee += PrintAbsentee;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
-            f.RepeatWeek += cmdRepeatWeek;
             OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
             frmScheduler.Closed += delegate
             {

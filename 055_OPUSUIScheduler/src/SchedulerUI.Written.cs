@@ -193,6 +193,8 @@ namespace OPUS.UI.Scheduler
             f.DeleteWeek += cmdDeleteWeek;
             f.SendSMSReminder += mnuSendSMSReminder_Click;
             f.SendSMS += mnuSendSMS_Click;
+            f.ActivatePatient += ActivatePatient;
+            f.RepeatWeek += cmdRepeatWeek;
             _objUI.FindBooking += FindBooking;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;

@@ -807,6 +807,88 @@ namespace OPUS.UI.Scheduler
             //refresh preblock model
             GetPreblockModelDynamic();
         }
+
+        /// <summary>
+        /// It will open either ListWaitingList or AppointmentRecallWatchList screen depending on the mode.
+        /// </summary>
+        /// <param name="parentForm">Parent form for the dialog.</param>
+        /// <param name="typeOfList">Type of the waitinglist. eg. DesiredWatchList, DesiredAppmtList, PendingAppmtList, PeriodicAppmtList.</param>
+        /// <param name="listMode">List mode. (Dialog,MDI)</param>
+        internal object OpenListWaitingList(Form parentForm, eWatchList typeOfList, eWaitingListMode listMode)
+        {
+            frmWatchList f = new frmWatchList(this, typeOfList, listMode);
+
+            // Only Dialog mode is supported here; the other mode throws. The method always returns
+            // null.
+            if (listMode == eWaitingListMode.Dialog)
+            {
+                f.ShowDialog(parentForm);
+            }
+            else
+            {
+                throw new Exception("Old function, use GetListWaitingListForm instead");
+            }
+            return null;
+        }
+
+        public bool PrintAppointmentsByPatientID(int actorID)
+        {
+            // Returns false without printing when no patient is selected.
+            if (!OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Patient))
+                return false;
+
+            var ds = OpusGlobal.Instance().SchedulerWebService.GetAppointments(actorID, false, false, false, new ArrayList(), false);
+            Reports.rptAppointments rpt = new UI.Scheduler.Reports.rptAppointments(ds, false, false, false, false, true, false);
+            PrintUI.PrintReport(rpt, PrintType.Default);
+            return true;
+        }
+
+        public bool printRecallReminder(DataSet ds)
+        {
+            // Business-specific report texts are requested when the business uses them, or for the
+            // public application in Sweden; otherwise business ID 0 is passed.
+            // (another version named the public sector a minor type; in this one it is the major type PublicSector)
+            DataSet dsRptTexts = OpusGlobal.Instance().MainWebService.GetReportTexts(OpusGlobal.Instance().ActiveBusiness.UseCompanySpecificReportTexts || (OpusGlobal.Instance().App.MajorType == MajorApplicationType.PublicSector && OpusGlobal.Instance().App.Country == OpusCountry.Sweden) ? OpusGlobal.Instance().ActiveBusiness.BLID : default(int), 460);
+            // No printing happens and nothing is logged if the report texts are missing.
+            if (dsRptTexts.Tables["rptTekster"].Rows.Count < 1)
+            {
+                UserMessage.ShowWarning(Properties.Resources.frmPrintRecallCard_errMsg_rptTextsMissing);
+                return false;
+            }
+            else
+            {
+                String Text = Functions.NotDBNullString(dsRptTexts.Tables["rptTekster"].Rows[0]["Overskrift"]);
+                String Header = Functions.NotDBNullString(dsRptTexts.Tables["rptTekster"].Rows[0]["Tekst"]);
+
+                Reports.rptRecallCard rpt = new UI.Scheduler.Reports.rptRecallCard(ds, "Patient", false, false, Text, Header);
+                PrintUI.PrintReport(rpt, PrintType.Recall_7007);
+                ArrayList records = new ArrayList();
+                // One log record is written for each patient row on the recall report, stamped
+                // with today's date. Nothing is inserted for an empty table.
+                foreach (DataRow dr in ds.Tables["Patient"].Rows)
+                {
+                    var regDataRecord = new DataRecord();
+                    regDataRecord.Code = 22602;
+                    regDataRecord.Status = "U";
+                    regDataRecord.BusinessLicenseID = OpusGlobal.Instance().ActiveBusiness.BLID;
+                    regDataRecord.CustomerID = (int)dr["ActorID"];
+                    regDataRecord.EmployeeLicenseID = OpusGlobal.Instance().ActiveEmployee.ELID;
+                    regDataRecord.RecordText = Properties.Resources.RecordText_SentReminderRecall + " " + DateTime.Today.ToShortDateString();
+                    records.Add((DataRecord)regDataRecord);
+                }
+
+                if (records.Count > 0)
+                    OpusGlobal.Instance().InsertRecords(this, records);
+
+                return true;
+            }
+
+        }
+
+        public void OpenTreatment(Treatment treatment)
+        {
+            new TreatmentUI(this, treatment).DisplayDialog();
+        }
     }
 
     #endregion

@@ -1,5 +1,5 @@
-// Written from its callers (frmWatchList.GetWaitingList, SchedulerUI's waiting list): what they use of UIScheduler and
-// stood nowhere.
+// Written from its callers (frmWatchList.GetWaitingList and GetSelectedCustomers, SchedulerUI's waiting list): what they
+// use of UIScheduler and stood nowhere.
 using System;
 using System.Data;
 
@@ -38,6 +38,14 @@ namespace OPUS.UI.Scheduler
                 row["Pride"] = pride;
             }
             return ds;
+        }
+
+        // The list's Select patients button (frmWatchList.GetSelectedCustomers) hands the chosen entries on to whoever
+        // opened the list: frmBooking subscribes to GhostListSelected while its list dialog is open.
+        public void GhostListIsSelected(object sender, OpusGhostListEventArgs e)
+        {
+            if (GhostListSelected != null)
+                GhostListSelected(sender, e);
         }
     }
 }

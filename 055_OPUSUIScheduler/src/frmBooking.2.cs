@@ -895,5 +895,96 @@ namespace OPUS.UI.Scheduler
                 this.HandleError(ex);
             }
         }
+
+        private void cmdGetPatient_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                bool enableRemoval = false;
+                // The list and its position are reset first; each button handler may fill _list,
+                // and an empty or null list switches list mode off again.
+                this._list = null;
+                this._listPos = -1;
+
+                Button button = (Button)sender;
+
+                if (button == this.cmdNewPatient)
+                {
+                    this.cmdNewPatientClick();
+                    // Only the waiting list allows the patient to be removed from the list
+                    // afterwards.
+                    this._patientListType = OpusPatientListType.None;
+                }
+                else if (button == this.cmdWaitinglist)
+                {
+                    this.cmdWaitingListClick();
+                    enableRemoval = true;
+                    this._patientListType = OpusPatientListType.WaitingList;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveWaiting;
+                }
+                else if (button == this.cmdCancelled)
+                {
+                    this.cmdCancelledClick();
+                    this._patientListType = OpusPatientListType.Cancelled;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveCancelled;
+                }
+                else if (button == this.cmdAbsentee)
+                {
+                    this.cmdAbsenteeClick();
+                    this._patientListType = OpusPatientListType.Absentee;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
+                }
+                else if (button == this.cmdQuickCall)
+                {
+                    this.cmdQuickCallClick();
+                    this._patientListType = OpusPatientListType.QuickCall;
+                    // The quick-call, planned-treatment and control lists reuse the absentee
+                    // removal text, although removal stays hidden for them.
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
+                }
+                else if (button == this.cmdPlannedTreatment)
+                {
+                    this.cmdPlannedTreatmentClick();
+                    this._patientListType = OpusPatientListType.PlannedTreatment;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
+                }
+                else if (button == this.cmdList)
+                {
+                    this.cmdControlListClick();
+                    this._patientListType = OpusPatientListType.ControlList;
+                    chkRemoveFromList.Text = Properties.Resources.frmBooking_RemoveAbsentee;
+                }
+
+                if (this._patientListType != OpusPatientListType.None)
+                {
+                    if (this._list != null)
+                    {
+                        if (this._list.Count == 0)
+                        {
+                            enableRemoval = false;
+                            this._patientListType = OpusPatientListType.None;
+                        }
+                        else
+                        {
+                            this.GetNextPatient();
+                        }
+                    }
+                    else
+                    {
+                        enableRemoval = false;
+                        this._patientListType = OpusPatientListType.None;
+                    }
+                }
+
+                chkRemoveFromList.Visible = enableRemoval;
+                cmdUndo.Enabled = enableRemoval;
+            }
+
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
+
     }
 }

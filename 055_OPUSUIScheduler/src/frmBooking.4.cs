@@ -836,5 +836,57 @@ namespace OPUS.UI.Scheduler
             cmdWaitinglist.Enabled = enabled;
         }
         #endregion
+
+        /// <summary>
+        /// The ghost list handler is attached only while the list dialog is open, so a selection
+        /// made there sets the list this form works through.
+        /// </summary>
+        private void cmdWaitingListClick()
+        {
+            _objUI.GhostListSelected += GhostListSelected;
+            _objUI.OpenListWaitingList(this.ParentForm, eWatchList.Waitinglist, eWaitingListMode.Booking);
+            _objUI.GhostListSelected -= GhostListSelected;
+            SetModified(true);
+        }
+
+        private void cmdCancelledClick()
+        {
+            _objUI.GhostListSelected += GhostListSelected;
+            _objUI.OpenListWaitingList(this.ParentForm, eWatchList.Cancelled, eWaitingListMode.Booking);
+            _objUI.GhostListSelected -= GhostListSelected;
+            SetModified(true);
+        }
+
+        private void cmdAbsenteeClick()
+        {
+            _objUI.GhostListSelected += GhostListSelected;
+            _objUI.OpenListWaitingList(this.ParentForm, eWatchList.NotArrivedPatient, eWaitingListMode.Booking);
+            _objUI.GhostListSelected -= GhostListSelected;
+            SetModified(true);
+        }
+
+        private void cmdQuickCallClick()
+        {
+            _objUI.GhostListSelected += GhostListSelected;
+            _objUI.OpenListWaitingList(this.ParentForm, eWatchList.QuickCall, eWaitingListMode.Booking);
+            _objUI.GhostListSelected -= GhostListSelected;
+            SetModified(true);
+        }
+
+        private void cmdPlannedTreatmentClick()
+        {
+            _objUI.GhostListSelected += GhostListSelected;
+            _objUI.OpenListWaitingList(this.ParentForm, eWatchList.PlannedTreatment, eWaitingListMode.Booking);
+            _objUI.GhostListSelected -= GhostListSelected;
+            SetModified(true);
+        }
+
+        private void cmdControlListClick()
+        {
+            _objUI.GhostListSelected += GhostListSelected;
+            _objUI.OpenListWaitingList(this.ParentForm, eWatchList.Control, eWaitingListMode.Booking);
+            _objUI.GhostListSelected -= GhostListSelected;
+            SetModified(true);
+        }
     }
 }

@@ -548,6 +548,7 @@ namespace OPUS.UI.Scheduler
             this.cmdWaitinglist.Size = new System.Drawing.Size(31, 23);
             this.cmdWaitinglist.TabIndex = 23;
             this.cmdWaitinglist.Text = "W";
+            this.cmdWaitinglist.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // cmdNewPatient
             // 
@@ -558,6 +559,7 @@ namespace OPUS.UI.Scheduler
             this.cmdNewPatient.Size = new System.Drawing.Size(82, 23);
             this.cmdNewPatient.TabIndex = 22;
             this.cmdNewPatient.Text = "New patient...";
+            this.cmdNewPatient.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // cmdAppText
             // 
@@ -581,6 +583,7 @@ namespace OPUS.UI.Scheduler
             this.cmdCancelled.Size = new System.Drawing.Size(31, 23);
             this.cmdCancelled.TabIndex = 25;
             this.cmdCancelled.Text = "C";
+            this.cmdCancelled.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // cmdAbsentee
             // 
@@ -591,6 +594,7 @@ namespace OPUS.UI.Scheduler
             this.cmdAbsentee.Size = new System.Drawing.Size(31, 23);
             this.cmdAbsentee.TabIndex = 24;
             this.cmdAbsentee.Text = "A";
+            this.cmdAbsentee.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // grpPatient
             // 
@@ -638,6 +642,7 @@ namespace OPUS.UI.Scheduler
             this.cmdPlannedTreatment.TabIndex = 29;
             this.cmdPlannedTreatment.Text = "PT";
             this.cmdPlannedTreatment.Visible = false;
+            this.cmdPlannedTreatment.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // chkChangeInWeb
             // 
@@ -659,6 +664,7 @@ namespace OPUS.UI.Scheduler
             this.cmdList.Size = new System.Drawing.Size(91, 23);
             this.cmdList.TabIndex = 28;
             this.cmdList.Text = "Bevakningslista";
+            this.cmdList.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // cmdQuickCall
             // 
@@ -669,6 +675,7 @@ namespace OPUS.UI.Scheduler
             this.cmdQuickCall.Size = new System.Drawing.Size(31, 23);
             this.cmdQuickCall.TabIndex = 27;
             this.cmdQuickCall.Text = "QS";
+            this.cmdQuickCall.Click += new System.EventHandler(this.cmdGetPatient_Click);
             // 
             // lblCustPersonalNo
             // 

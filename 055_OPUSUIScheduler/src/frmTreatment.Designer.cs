@@ -402,12 +402,12 @@ namespace OPUS.UI.Scheduler
                 this.lblSurface.Text = Properties.Resources.frmTreatment_lblSurface_Text + ":";
 
                 this.grpPrice.Text = Properties.Resources.frmTreatment_grpPrice_Text;
-                this.lblMinutes.Text = Resources.ResText_Minutes + ":";
+                this.lblMinutes.Text = Properties.Resources.ResText_Minutes + ":";
                 this.optTime.Text = Properties.Resources.frmTreatment_optTime_Text;
-                this.optOwn.Text = Resources.ResText_Own;
-                this.optHigh.Text = Resources.ResText_High;
-                this.optMiddle.Text = Resources.ResText_Middle;
-                this.optLow.Text = Resources.ResText_Low;
+                this.optOwn.Text = Properties.Resources.ResText_Own;
+                this.optHigh.Text = Properties.Resources.ResText_High;
+                this.optMiddle.Text = Properties.Resources.ResText_Middle;
+                this.optLow.Text = Properties.Resources.ResText_Low;
 
                 this.lblNoOf.Text = Properties.Resources.frmTreatment_lblNoOf_Text + ":";
                 this.lblAmount.Text = GetString("ResText_Amount", "Amount", false) + ":";

@@ -6,8 +6,6 @@ namespace OPUS.UI.Scheduler
     {
         private void WaitingHandlers_frmWatchList_cs()
         {
-            // frmWatchList.cs line 2580
-            this.cmdSelectPatients.Click += new System.EventHandler(this.cmdSelectPatients_Click);
             // frmWatchList.cs line 2619
             this.cmdPrintAbsentee.Click += new System.EventHandler(this.cmdPrintAbsentee_Click);
         }

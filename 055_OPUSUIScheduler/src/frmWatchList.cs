@@ -2337,6 +2337,7 @@ namespace OPUS.UI.Scheduler
             this.cmdSelectPatients.TabIndex = 248;
             this.cmdSelectPatients.Text = "&Select patients";
             this.cmdSelectPatients.UseVisualStyleBackColor = false;
+            this.cmdSelectPatients.Click += new System.EventHandler(this.cmdSelectPatients_Click);
             // 
             // gridAppointments
             // 
@@ -2694,5 +2695,135 @@ namespace OPUS.UI.Scheduler
             WaitingList = 16
         }
         #endregion
+
+        private void GetSelectedCustomers()
+        {
+            if (_listMode == OPUS.Main.eWaitingListMode.prbSelectCustomersView)
+            {
+                OpusGhostList ghostList = new OpusGhostList();
+
+                bool checkPlanTreat = false;
+
+                foreach (Infragistics.Win.UltraWinGrid.UltraGridRow row in this.gridWatchList.Rows)
+                {
+                    // This cast, like the others on "Choosen", assumes every row holds a bool in
+                    // that unbound cell. A null value would throw.
+                    if ((bool)row.Cells["Choosen"].Value == true)
+                    {
+                        eBookingHistoryType bookingHistoryType = eBookingHistoryType.Unknown;
+                        switch (Convert.ToInt16(row.Cells["GhostType"].Value))
+                        {
+                            case (int)eWatchList.Absentee:
+                                bookingHistoryType = eBookingHistoryType.Absentee;
+                                break;
+                            case (int)eWatchList.Canceled:
+                                bookingHistoryType = eBookingHistoryType.CanceledClinic;
+                                break;
+                            case (int)eWatchList.QCS:
+                                checkPlanTreat = true;
+                                bookingHistoryType = eBookingHistoryType.MovedQuickCallSystem;
+                                break;
+                        }
+
+                        // Once a QCS row has been seen, checkPlanTreat stays true. The question is
+                        // then asked again for every later selected row. Answering No leaves the
+                        // method without notifying the scheduler and without closing the form, and
+                        // all selections made so far are discarded.
+                        if (checkPlanTreat)
+                        {
+                            string msg = string.Format("{0}\n{1}\n\n{2}", _resMsgNewAppointment, _resMsgWhenSaving, _resMsgContinue);
+                            DialogResult result = UserMessage.ShowQuestion(this, msg);
+                            this.Refresh();
+                            if (result == DialogResult.No)
+                            {
+                                return;
+                            }
+                        }
+
+                        if (bookingHistoryType == eBookingHistoryType.Absentee ||
+                            bookingHistoryType == eBookingHistoryType.CanceledClinic ||
+                            bookingHistoryType == eBookingHistoryType.CanceledPatient)
+                        {
+                            // Absentee and cancelled rows reuse the history row already stored
+                            // with the ghost booking. Only the ID is passed on, with -1 in the
+                            // fourth argument, and the original date, user, reason and type are
+                            // kept.
+                            DataRow[] rowsGB = _ghostBookingDS.Tables["GhostBooking"].Select("GhostBookingID = " + ((int)row.Cells["GhostBookingID"].Value).ToString());
+
+                            if (rowsGB.Length > 0)
+                            {
+                                DataRow rowGhostBooking = rowsGB[0];
+                                DataRow[] rowsBH = rowGhostBooking.GetChildRows("BookingHistory");
+
+                                if (rowsBH.Length > 0)
+                                {
+                                    DataRow rowBH = rowsBH[0];
+
+                                    string oldReason = "";
+                                    int oldUser = 0;
+
+                                    if (rowBH["Reason"] != DBNull.Value)
+                                        oldReason = rowBH["Reason"].ToString();
+
+                                    if (rowBH["User_ID"] != DBNull.Value)
+                                        oldUser = (int)rowBH["User_ID"];
+
+                                    BookingHistory withSameValues = new BookingHistory(
+                                                        (byte[])rowBH["TS_Booking"],
+                                                        (DateTime)rowBH["Date"],
+                                                        (int)rowBH["BookingHistoryID"],
+                                                        -1,
+                                                        (int)rowBH["OldBooking_ID"],
+                                                        (int)rowBH["OriginalBooking_ID"],
+                                                        oldUser,
+                                                        oldReason,
+                                                        (bool)rowBH["OnPatientsDemand"],
+                                                        (eBookingHistoryType)Convert.ToInt32(rowBH["Type"])
+                                                        );
+                                    ghostList.Add(withSameValues, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
+                                }
+                                else
+                                {
+                                    ghostList.Add(null, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
+                                }
+                            }
+                            else
+                            {
+                                ghostList.Add(null, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
+                            }
+                        }
+                        else if (row.Cells["BookingOriginalID"].Value != DBNull.Value)
+                        {
+                            BookingHistory newBookingHistory = new BookingHistory(
+                                                        (byte[])(row.Cells["TS_Booking"].Value),
+                                                        DateTime.Now,
+                                                        -1,
+                                                        0,
+                                                        (int)row.Cells["OriginalBooking_ID"].Value,
+                                                        (int)row.Cells["BookingOriginalID"].Value,
+                                                        (int)row.Cells["RegByUser_ID"].Value,
+                                                        "",
+                                                        false,
+                                                        bookingHistoryType);
+                            ghostList.Add(newBookingHistory, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
+                        }
+                        else
+                        {
+                            ghostList.Add(null, (int)row.Cells["GhostBookingID"].Value, (int)row.Cells["Actor_ID"].Value);
+                        }
+                    }
+                }
+
+                // An empty selection sends nothing, but the form still closes.
+                if (ghostList.Count != 0)
+                    _schedulerUI.GhostListIsSelected(this, new OpusGhostListEventArgs(ghostList));
+                this.Close();
+            }
+        }
+
+        private void cmdSelectPatients_Click(object sender, System.EventArgs e)
+        {
+            GetSelectedCustomers();
+        }
     }
 }

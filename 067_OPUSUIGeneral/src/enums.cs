@@ -263,7 +263,11 @@ namespace OPUS.UI.General
 		// type) and prints the agreement's calculation with AVTALE_TIMEBEHANDLER, the agreement's profile (Laser), as
 		// modKjOrt.PrintBehAvtale prints the agreement.
 		OpusReportPreview = PrintPreview,
-		AVTALE_TIMEBEHANDLER = Laser
+		AVTALE_TIMEBEHANDLER = Laser,
+		// 055's UIScheduler prints a patient's appointments as a plain report (Default, the Standard profile) and the recall
+		// reminders on the recall card's profile, 7007 (Recall_7007).
+		Default = Standard,
+		Recall_7007 = RecallCard
 	}
 
 	/// <summary>

@@ -561,7 +561,7 @@ namespace OPUS.DataAccess
             // 055's appointment book (PlannerSettings.AutomaticAssignEmployeeResource): the next free row and code of group 3000.
             SettingDataTabel.AddSettingRow(      440,      440,     3000,       63,        5, "Boolean", "false", "Automatically assign the employee of a resource to a new booking", 71, CCountryNo, 32767, 0, 0);
             SettingDataTabel.AddSettingRow(      441,      441,     3000,       64,        5, "Boolean", "false", "Book a waiting-list entry on its own employee and clinic", 71, CCountryNo, 32767, 0, 0);
-            SettingDataTabel.AddSettingRow(      442,      442,     3000,       65,        5, "Boolean", "false", "Open the patient's record when the patient is activated from a booking", 71, CCountryNo, 32767, 0, 0);
+            SettingDataTabel.AddSettingRow(      442,      442,     3000,       65,        5, "Boolean", "false", "Activate the provider with the patient activated from a booking", 71, CCountryNo, 32767, 0, 0);
 
             // The table is handed back unsaved, so the caller decides how and when these defaults
             // are stored.

@@ -796,6 +796,10 @@ namespace OPUS.Main
         GeneralControl = None,
         // 007's frmIsTrygdSoknad designer (s7-v) ties its buttons to TrygdeSoknad (the insurance application); no seed or
         // upgrade step registers it: new (a number well clear of the last one).
-        TrygdeSoknad = 1481
+        TrygdeSoknad = 1481,
+        // 055's frmBookingDuration ties its buttons to no entity (None) and frmTreatment its price buttons to the tariff,
+        // the price entity.
+        EntityUndefined = None,
+        Tariff = Price
     }
 }

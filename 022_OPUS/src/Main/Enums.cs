@@ -594,7 +594,9 @@ namespace OPUS.Main
         // single right, Yes (every bit of the short is taken).
         Page1 = Yes,
         // 007's frm_StatusSok (s7-O) shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
-        VIEW_DETAILPROTECTEDADDRESS = View_Protected
+        VIEW_DETAILPROTECTEDADDRESS = View_Protected,
+        // 055's frmBookingDuration ties its buttons to no permission check.
+        ActionUndefined = NotSet
     }
 
     [Serializable]

@@ -360,8 +360,9 @@ namespace OPUS.Main
         // SQL of the first commit names it: the next unused number, seeded by 070's OpusDBPredef (row 440, off).
         AutomaticAssignEmployeeResource = 63,
         // 055's SchedulerUI (New Booking from the waiting-list panel) books the entry on its own responsible employee and
-        // clinic, and UIScheduler.ActivatePatient opens the patient's record with the activation from the book: new,
-        // the next unused numbers, seeded by 070's OpusDBPredef (rows 441, 442, off).
+        // clinic; UIScheduler.ActivatePatient hands the planner's double-click setting on with the patient's activation
+        // from the book (as its activateProvider): new, the next unused numbers, seeded by 070's OpusDBPredef (rows 441,
+        // 442, off).
         CreateBookingOnEmployeeWithNextPartsId = 64,
         PlannerDoubleClickAppointment_JournalFields11 = 65
     }

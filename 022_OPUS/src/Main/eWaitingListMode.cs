@@ -15,7 +15,9 @@ namespace OPUS.Main
         // the plain list view (the button hides).
         prbSelectCustomersView = SelectList,
         prbWaitingListView = List,
-        // 055's frmBooking opens a list to pick an entry into the booking: new, the next unused number.
-        Booking = 3
+        // 055's frmBooking opens a list to pick entries into the booking, which UIScheduler.OpenListWaitingList opens as
+        // a dialog: the view that selects patients (its Select patients button hands the chosen rows to the booking).
+        Booking = SelectList,
+        Dialog = SelectList
     }
 }

@@ -17,6 +17,8 @@ namespace OPUS.Data.Scheduler
         // 055's UIScheduler.DeleteWorkingHour reads one work period by its ID: the rows alone.
         WORKPERIOD = BasicData,
         // 055's SchedulerUI.CompleteWorkingHourMovement reads the day's work periods: the rows alone.
-        Normal = BasicData
+        Normal = BasicData,
+        // 055's SelectFromCheckedListBoxUI reads the employee's coming work periods: the rows alone.
+        AllWorkPeriodsSelection = BasicData
     }
 }
