@@ -277,7 +277,11 @@ namespace OPUS.UI.General
 		PrintOriginalTestRejectedIfAlreadyPrinted = Invoice, VisiblePrinting = Invoice, Prompt = PrintPreview,
 		ReReport = Standard, Setup = Standard, GENERAL = Standard,
 		// 056's archive list prints its list on A4.
-		ArchiveA4 = List
+		ArchiveA4 = List,
+		// 055's UIScheduler prints a patient's appointments as a plain report (Default, the Standard profile) and the recall
+		// reminders on the recall card's profile, 7007 (Recall_7007).
+		Default = Standard,
+		Recall_7007 = RecallCard
 	}
 
 	/// <summary>

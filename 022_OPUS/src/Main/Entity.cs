@@ -811,6 +811,10 @@ namespace OPUS.Main
         ArchiveListMergeAddress = Application_MergeAddresses,
         ArchiveListSendEmail = BookOrRecall_EMail,
         ArchiveListSendSMS = BookOrRecall_SMS,
-        ArchiveListExport = ArchiveList
+        ArchiveListExport = ArchiveList,
+        // 055's frmBookingDuration ties its buttons to no entity (None) and frmTreatment its price buttons to the tariff,
+        // the price entity.
+        EntityUndefined = None,
+        Tariff = Price
     }
 }

@@ -205,7 +205,10 @@ namespace OPUS.Main
         // the top bit, which no other country or OpusBuild flag uses.
         NewZealand = int.MinValue,
         // 007's frmHenvList: the Spanish installations (Spanish above).
-        Spain = Spanish
+        Spain = Spanish,
+        // 055's SchedulerUI.ActorChanged ignores the message central's patient changes in Qatar; no value in the first
+        // commit: a new bit, free among the countries.
+        Qatar = 0x80000
     }
 
     [Serializable]
@@ -637,7 +640,9 @@ namespace OPUS.Main
         InstallByOwn = Own,
         Install = All,
         // 007's frm_StatusSok (s7-O) shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
-        VIEW_DETAILPROTECTEDADDRESS = View_Protected
+        VIEW_DETAILPROTECTEDADDRESS = View_Protected,
+        // 055's frmBookingDuration ties its buttons to no permission check.
+        ActionUndefined = NotSet
     }
 
     [Serializable]
