@@ -39,7 +39,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
     /// <summary>
     /// Serializes and deserializes Samhandling messages
     /// </summary>
-    public static class MessageSerializer
+    public static partial class MessageSerializer
     {
 
         #region  Deserialize
@@ -113,81 +113,23 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
             // deserialize message
             switch (mt)
             {
-                case MessageType.HENVISNING:
-                    // Referrals share one message type but two schema versions; only this exact
-                    // namespace selects the newer handler, and any other namespace, including
-                    // null, falls back to the older one.
-                    if (MessageHandler.GetMessageNamespace(xmlMessage) == "http://ehelse.no/xmlstds/henvisning/2017-11-30")
-                        return Henvisning20Handler.CreateHandler(xmlMessage, verifySchema);
-                    else
-                        return HenvisningHandler.CreateHandler(xmlMessage, verifySchema);
-                case MessageType.EPIKRISE:
-                    return EpikriseHandler.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.APPREC:
                     return AppRecCommon.CreateHandler(xmlMessage, verifySchema);
-                case MessageType.LABSVAR:
-                    return LabsvarHandler.CreateHandler(xmlMessage, verifySchema);
                 case MessageType.DIALOGMELDING:
                     return DialogmeldingHandler.CreateHandler(xmlMessage, verifySchema);
-                case MessageType.INNLEGGELSESRAPPORT:
-                    return new InnleggelsesrapportHandler(xmlMessage, verifySchema);
-                // KONSULTASJON and HelseopplysningerTilLege share one handler, just as
-                // HelseopplysningerVedSoknad and HELSEOPPLYSNINGER do below.
-                case MessageType.KONSULTASJON:
-                case MessageType.HelseopplysningerTilLege:
-                    return new HelseopplysningerTilLegeHandler(xmlMessage, verifySchema);
-                case MessageType.HelseopplysningerVedSoknad:
-                case MessageType.HELSEOPPLYSNINGER:
-                    return new HelseopplysningerHandler(xmlMessage, verifySchema);
-                case MessageType.FRAVARSMELDING:
-                    return new MeldingFravarHandlerV15(xmlMessage, verifySchema);
-                case MessageType.ORIENTERING_TJENESTETILBUD:
-                    return new OrienteringOmTjenestetilbudHandler(xmlMessage, verifySchema);
-                case MessageType.PASIENTLOGISTIKK:
-                    return new PasientlogistikkHandler(xmlMessage, verifySchema);
-                case MessageType.TVERRFAGLIG_EPIKRISE:
-                    return new TverrfagligEpikriseHandler(xmlMessage, verifySchema);
-                case MessageType.MEDISINSKE_OPPLYSNINGER:
-                    return new MedisinskeOpplysningerHandler(xmlMessage, verifySchema);
                 case MessageType.BEHANDLERKRAV:
                     return new BehandlerKravHandler(xmlMessage, verifySchema);
                 case MessageType.HODEMELDING:
                     return new MsgHeadHandler(xmlMessage, verifySchema);
-                case MessageType.SMSLINK:
-                    // This handler takes no verifySchema argument, so schema checking is never
-                    // applied on this branch.
-                    return new SMSLinkHandler(xmlMessage);
                 case MessageType.MEDAXESS:
                     return MedaxessHandler.Create(xmlMessage, verifySchema, out discardMessage);
-                case MessageType.EPJEKSTRAKT:
-                    return new EPJEkstraktHandler(xmlMessage, verifySchema);
-                case MessageType.EPJCAVE:
-                    return new EPJCaveHandler(xmlMessage, verifySchema);
-                case MessageType.EPJJOURNALNOTAT:
-                    return new EPJJournalnotatHandler(xmlMessage, verifySchema);
-                case MessageType.EPJLEGEMIDDEL:
-                    return new EPJLegemiddelHandler(xmlMessage, verifySchema);
                 case MessageType.EPJTILLEGGSINFO:
                     return new EPJTilleggsinfoHandler(xmlMessage, verifySchema);
-                case MessageType.EPJMSGHEAD:
-                    return new EPJMsgHeadHandler(xmlMessage, verifySchema);
 
                 case MessageType.SYSVAKHENDELSEREQUEST:
                     return new SysvakHendelseRequestHandler(xmlMessage, verifySchema);
-                case MessageType.SYSVAKHENDELSERESPONSE:
-                    return new SysvakHendelseResponseHandler(xmlMessage, verifySchema);
-                case MessageType.SYSVAKKODEVERKREQUEST:
-                    return new SysvakKodeverkRequestHandler(xmlMessage, verifySchema);
-                case MessageType.SYSVAKKODEVERKRESPONSE:
-                    return new SysvakKodeverkResponseHandler(xmlMessage, verifySchema);
-                case MessageType.SYSVAKSOKREQUEST:
-                    return new SysvakSokRequestHandler(xmlMessage, verifySchema);
-                case MessageType.SYSVAKSOKRESPONSE:
-                    return new SysvakSokResponseHandler(xmlMessage, verifySchema);
                 case MessageType.VEDERLAGSTREKK:
                    return new VederlagstrekkHandler(xmlMessage, verifySchema);
-                case MessageType.REKVISISJON:
-                   return new RekvisisjonHandler(xmlMessage, verifySchema);
                 case MessageType.INCOMEREQUEST:
                     return new IncomeRequestHandler(xmlMessage, verifySchema);
                 case MessageType.PERSONER:
@@ -200,10 +142,18 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
                    return DeserializeMessageAutoDetect(xmlMessage, verifySchema);
                 default:
                     // Types without a case return null rather than throwing, and callers turn null
-                    // into UnknownMessageTypeException.
-                    return null;
+                    // into UnknownMessageTypeException. The cases whose handlers wait stand in
+                    // MessageSerializer.Waiting.cs; while it is left out, the call below is removed.
+                    IMessage waiting = null;
+                    DeserializeWaitingMessage(mt, xmlMessage, verifySchema, ref waiting);
+                    return waiting;
             }
         }
+
+        /// <summary>
+        /// The switch cases of DeserializeMessage whose handlers wait (MessageSerializer.Waiting.cs).
+        /// </summary>
+        static partial void DeserializeWaitingMessage(MessageType mt, Stream xmlMessage, bool verifySchema, ref IMessage result);
 
         #endregion
 

@@ -1,0 +1,115 @@
+// Waiting piece of MessageSerializer.DeserializeMessage: the switch cases whose handlers are left out or stand nowhere
+// (HenvisningHandler 1.0, SMSLinkHandler, EPJ Ekstrakt/Cave/Journalnotat, Sysvak responses/Kodeverk, Pomelding v15
+// HelseopplysningerHandler/MeldingFravarHandlerV15: no file holds them; Epikrise, Labsvar, Pomelding v15, EPJ Legemiddel,
+// EPJ MsgHead, Sysvak Sok, Rekvisisjon: left out, their XML classes are absent). Moved unchanged; left out (README).
+// waits for: The name 'HenvisningHandler' does not exist in the current context
+using System;
+using System.IO;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Exceptions;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Henvisning;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Henvisning20;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.SMSLink;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Epikrise;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.AppRec;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Labsvar;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Dialogmelding;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v16;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Pomelding_v15;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common.Interfaces;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Medaxess;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJEkstrakt;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJCave;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJJournalnotat;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJLegemiddel;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ.EPJTilleggsinfo;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.EPJ;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.MsgHead;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Sysvak.KodeverkRequest;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Sysvak.KodeverkResponse;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Sysvak.HendelseRequest;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Sysvak.HendelseResponse;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Sysvak.SokRequest;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Sysvak.SokResponse;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Vederlagstrekk;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Rekvisisjon;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Personer;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.IncomeRequest;
+using Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.TjenesteOversikt;
+
+namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1
+{
+    public static partial class MessageSerializer
+    {
+        static partial void DeserializeWaitingMessage(MessageType mt, Stream xmlMessage, bool verifySchema, ref IMessage result)
+        {
+            result = Deserialize();
+            IMessage Deserialize()
+            {
+            switch (mt)
+            {
+                case MessageType.HENVISNING:
+                    // Referrals share one message type but two schema versions; only this exact
+                    // namespace selects the newer handler, and any other namespace, including
+                    // null, falls back to the older one.
+                    if (MessageHandler.GetMessageNamespace(xmlMessage) == "http://ehelse.no/xmlstds/henvisning/2017-11-30")
+                        return Henvisning20Handler.CreateHandler(xmlMessage, verifySchema);
+                    else
+                        return HenvisningHandler.CreateHandler(xmlMessage, verifySchema);
+                case MessageType.EPIKRISE:
+                    return EpikriseHandler.CreateHandler(xmlMessage, verifySchema);
+                case MessageType.LABSVAR:
+                    return LabsvarHandler.CreateHandler(xmlMessage, verifySchema);
+                case MessageType.INNLEGGELSESRAPPORT:
+                    return new InnleggelsesrapportHandler(xmlMessage, verifySchema);
+                // KONSULTASJON and HelseopplysningerTilLege share one handler, just as
+                // HelseopplysningerVedSoknad and HELSEOPPLYSNINGER do below.
+                case MessageType.KONSULTASJON:
+                case MessageType.HelseopplysningerTilLege:
+                    return new HelseopplysningerTilLegeHandler(xmlMessage, verifySchema);
+                case MessageType.HelseopplysningerVedSoknad:
+                case MessageType.HELSEOPPLYSNINGER:
+                    return new HelseopplysningerHandler(xmlMessage, verifySchema);
+                case MessageType.FRAVARSMELDING:
+                    return new MeldingFravarHandlerV15(xmlMessage, verifySchema);
+                case MessageType.ORIENTERING_TJENESTETILBUD:
+                    return new OrienteringOmTjenestetilbudHandler(xmlMessage, verifySchema);
+                case MessageType.PASIENTLOGISTIKK:
+                    return new PasientlogistikkHandler(xmlMessage, verifySchema);
+                case MessageType.TVERRFAGLIG_EPIKRISE:
+                    return new TverrfagligEpikriseHandler(xmlMessage, verifySchema);
+                case MessageType.MEDISINSKE_OPPLYSNINGER:
+                    return new MedisinskeOpplysningerHandler(xmlMessage, verifySchema);
+                case MessageType.SMSLINK:
+                    // This handler takes no verifySchema argument, so schema checking is never
+                    // applied on this branch.
+                    return new SMSLinkHandler(xmlMessage);
+                case MessageType.EPJEKSTRAKT:
+                    return new EPJEkstraktHandler(xmlMessage, verifySchema);
+                case MessageType.EPJCAVE:
+                    return new EPJCaveHandler(xmlMessage, verifySchema);
+                case MessageType.EPJJOURNALNOTAT:
+                    return new EPJJournalnotatHandler(xmlMessage, verifySchema);
+                case MessageType.EPJLEGEMIDDEL:
+                    return new EPJLegemiddelHandler(xmlMessage, verifySchema);
+                case MessageType.EPJMSGHEAD:
+                    return new EPJMsgHeadHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKHENDELSERESPONSE:
+                    return new SysvakHendelseResponseHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKKODEVERKREQUEST:
+                    return new SysvakKodeverkRequestHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKKODEVERKRESPONSE:
+                    return new SysvakKodeverkResponseHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKSOKREQUEST:
+                    return new SysvakSokRequestHandler(xmlMessage, verifySchema);
+                case MessageType.SYSVAKSOKRESPONSE:
+                    return new SysvakSokResponseHandler(xmlMessage, verifySchema);
+                case MessageType.REKVISISJON:
+                   return new RekvisisjonHandler(xmlMessage, verifySchema);
+            }
+            return null;
+            }
+        }
+    }
+}
