@@ -339,7 +339,10 @@ namespace OPUS.Main
         // 007's frmEndreBeh (OPUS_Und, the teaching install) and frmMottaHenvisning (Tannlege, whose dentist button takes
         // the doctor wording, as Dentist gives 032's frmSearch): the same types under other names.
         OPUS_Und = DentEdu,
-        Tannlege = Dentist
+        Tannlege = Dentist,
+        // 023's cls_HELFO.SkrivNoAlleRegn takes the claim's practitioner per employee in the Norwegian dental type: the
+        // DentalCare type under another name.
+        dental = DentalCare
     }
 
     [Serializable]

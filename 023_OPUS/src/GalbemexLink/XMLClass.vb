@@ -478,7 +478,7 @@ Public Class XMLClass
         ''This is a simple testing function.
         ''It reads an XML file with a BehandlerKrav using MessageTools to read information
         Dim behandlerKravFileInfo As New FileInfo(file_behandlerkrav)
-        Dim behandlerKravReadStream As Stream = behandlerKravFileInfo.OpenRead()
+        Dim behandlerKravReadStream As IO.Stream = behandlerKravFileInfo.OpenRead()
 
         'automatically detect and load the message
         'also validate against schema

@@ -415,7 +415,7 @@ Partial Public Class cls_HELFO
                                             OpusNRefType15.RøntgenLege
 
                                         If Rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
-                                            aTreatmentRow(7) = BNum(Rs.Fields("FKHon2").Value) - System.Convert.ToDouble(Decimal.Round(BNum(Rs.Fields("FKHon2").Value), MidpointRounding.ToEven))
+                                            aTreatmentRow(7) = BNum(Rs.Fields("FKHon2").Value) - System.Convert.ToDouble(Decimal.Round(CDec(BNum(Rs.Fields("FKHon2").Value)), MidpointRounding.ToEven))
                                             aTreatmentRow(5) = BNum(Rs.Fields("FKHon2").Value)
 
                                         Else
@@ -524,7 +524,7 @@ Partial Public Class cls_HELFO
                                                 If TretmentRef = OpusNRefType15.PerioB Then
                                                     aTreatmentRow(7) = 0
                                                 Else
-                                                    aTreatmentRow(7) = BNum(Rs.Fields("FKHon2").Value) - System.Convert.ToDouble(Decimal.Round(BNum(Rs.Fields("FKHon2").Value), MidpointRounding.ToEven))
+                                                    aTreatmentRow(7) = BNum(Rs.Fields("FKHon2").Value) - System.Convert.ToDouble(Decimal.Round(CDec(BNum(Rs.Fields("FKHon2").Value)), MidpointRounding.ToEven))
                                                 End If
                                                 aTreatmentRow(5) = BNum(Rs.Fields("FKHon2").Value)
                                             Else
@@ -562,7 +562,7 @@ Partial Public Class cls_HELFO
                                             If TretmentRef = OpusNRefType15.PerioB Then
                                                 aTreatmentRow(7) = 0
                                             Else
-                                                aTreatmentRow(7) = BNum(Rs.Fields("FKHon2").Value) - System.Convert.ToDouble(Decimal.Round(BNum(Rs.Fields("FKHon2").Value), MidpointRounding.ToEven))
+                                                aTreatmentRow(7) = BNum(Rs.Fields("FKHon2").Value) - System.Convert.ToDouble(Decimal.Round(CDec(BNum(Rs.Fields("FKHon2").Value)), MidpointRounding.ToEven))
                                             End If
                                             aTreatmentRow(5) = BNum(Rs.Fields("FKHon2").Value)
                                         Else

@@ -4,6 +4,45 @@ Imports OPUS.UI
 
 Namespace GalbemexLink
 Partial Public Class cls_HELFO
+    Public Sub ShowHumanApprec(ByVal _ID As Long, ByVal _type As AppRecSource, Optional ByVal _CodeX As Integer = 0)
+        Dim Rs As New ADODB.Recordset
+        Select Case _type
+            Case AppRecSource.BehandlerKrav
+
+                ' A treatment claim is found through its payment row. Its message GUID is the
+                ' parent reference on the agency response.
+                Rs.Open("SELECT NoNAVResponseMessage.NoNAVResponseMessageGUID FROM lnkBetalingEDI " & _
+                        "INNER JOIN NoNAVResponseMessage ON lnkBetalingEDI.MessageGUID = NoNAVResponseMessage.RefToParentGUID " & _
+                        "WHERE (lnkBetalingEDI.BetalingID = " & _ID & ")", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            Case AppRecSource.Sykemelding
+                ' _CodeX picks the sick-note table. 0 reads NoNAV0807 and 2019 reads
+                ' NoNAV08072019, and the key column is named after each table.
+                Select Case _CodeX
+                    Case 0
+                        Rs.Open("SELECT NoNAVResponseMessage.NoNAVResponseMessageGUID FROM NoNAV0807 " & _
+                                "INNER JOIN NoNAVResponseMessage ON NoNAV0807.MsgId = NoNAVResponseMessage.RefToParentGUID " & _
+                                "WHERE (NoNAV0807.NoNAV0807ID = " & _ID & ")", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+                    Case 2019
+                        Rs.Open("SELECT NoNAVResponseMessage.NoNAVResponseMessageGUID FROM NoNAV08072019 " & _
+                                "INNER JOIN NoNAVResponseMessage ON NoNAV08072019.MsgId = NoNAVResponseMessage.RefToParentGUID " & _
+                                "WHERE (NoNAV08072019.NoNAV08072019ID = " & _ID & ")", Con, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+                End Select
+
+        End Select
+        ' When the agency has no response stored, no form opens and the method returns without a
+        ' message.
+        If Not Rs.EOF Then
+            ' The cast works only while both AppRecSource enums keep the same numbers:
+            ' BehandlerKrav 0 and Sykemelding 1.
+            Dim frm As New frmViewHuman(Con, CType(_type, frmViewHuman.AppRecSource))
+            ' If a claim or sick note has several responses, only the first row returned is shown.
+            frm._Guid = CStr(Rs("NoNAVResponseMessageGUID").Value)
+            frm._TVRID = 0
+            ' The dialog is modal, so this call blocks until the user closes the receipt.
+            frm.ShowDialog()
+        End If
+    End Sub
+
     ''' <summary>
     ''' A new GUID is made for each instance when it is created.
     ''' </summary>
@@ -58,6 +97,9 @@ Partial Public Class cls_HELFO
         IS2024 = 202401
         IS2025 = 202501
         IS2026 = 202601
+        ' The transmission forms that SkrivNoSamleregning13 (.6) compares with: new values (no file gives them).
+        Electronic = 1
+        EDIFact = 2
     End Enum
 
     ''' <summary>
@@ -87,6 +129,13 @@ Partial Public Class cls_HELFO
         ErklYrkesskade = 25
         RøntgenLege = 26
         TUFKjort = 27
+        ' Names the later claim writers (.23, .30) read that stand nowhere: new numbers, the next free after 007's
+        ' Orto (30) and Tak2Perio (31) of the same RegningType column.
+        PerioFullA = 32
+        PerioFullB = 33
+        SAFL = 34
+        Samkjort = 35
+        Ytrefag = 36
     End Enum
 
     ''' <summary>
@@ -116,6 +165,8 @@ Partial Public Class cls_HELFO
         RøntgenLege = 26
         TUFKjort = 27
         US75år = 28
+        ' .24 reads it; it stands nowhere: the next free number (see OpusNRefType09).
+        EngangUtgift = 37
     End Enum
 
     ''' <summary>
@@ -211,6 +262,8 @@ Partial Public Class cls_HELFO
         RøntgenLege = 26
         TUFKjort = 27
         Tanntap = 29
+        ' .25 reads RøntgenLege under this name too.
+        Rontgen = RøntgenLege
     End Enum
 
     ''' <summary>
@@ -270,6 +323,35 @@ Partial Public Class cls_HELFO
         RøntgenLege = 26
         TUFKjort = 27
         Tanntap = 29
+        ' The later claim writers (.26 to .36, .27, RALLAVIK) read these names. Those whose text
+        ' (NoRefTypeLangTekst15) names the same category are the same number:
+        Sjeldne = sMT
+        LKG = LKGSpalte
+        Svulst = Kreft
+        Svulster = Kreft
+        Infeksjon = IB
+        Egenomsorg = MEvne
+        Munntorrhet = Hypo
+        ' the others stand nowhere: the next free numbers (see OpusNRefType09).
+        Protetikkrefusjon = 38
+        DOKIRURGI = 39
+        Konsesjon200 = 40
+        Konsesjon210 = 41
+        Konsesjon220 = 42
+        Konsesjon300 = 43
+        SFC = 44
+        Atferd = 45
+        NarkoseTillegg = 46
+        Head = 47
+        PerioC = 48
+        KroneA = 49
+        KroneB = 50
+        KroneC = 51
+        KroneD = 52
+        Anestesi = 53
+        NarkoseA = 54
+        NarkoseK = 55
+        LosBEH = 56
     End Enum
 
     ''' <summary>
@@ -337,6 +419,37 @@ Partial Public Class cls_HELFO
             Case Else : Return 0.0
         End Select
     End Function
+
+    ' The follow-up stay of a claim that SkrivNoTrygdSkjema18 (.28) starts from: stands nowhere; none is 0.
+    Enum TKassen_Oppfoelging_opphold
+        Ikke_opphold = 0
+    End Enum
+
+    ' The orthodontic refund (RefusjonOrto) of a Bitt line, read by .3: the numbers 007's Norsk (SkrivNoTrygdRegning)
+    ' gives the same five lines (Bitt1 to Bitt5).
+    Enum RefusjonsOrto
+        Basisbehandling = 1
+        Transporthjelp = 2
+        Væreførerbehov = 3
+        Hjelpestønad = 4
+        Grunnstønad = 5
+    End Enum
+
+    ' The same five RefusjonOrto lines under the names .6 reads (BittF1 to BittF5).
+    Enum OpusNRefTypeRefusjonsart
+        BITTOkkGRUnnlag = 1
+        BITTExtTT = 2
+        BITTRE = 3
+        BITTKonTT = 4
+        BITTKonRE = 5
+    End Enum
+
+    ' The patient's OrthoRefund (022's eOrthoRefund, 007's OpusNRefusion) that GalbemexLink/cls_HELFO gives sibling
+    ' discount for: they stand nowhere, the next free numbers of that column.
+    Enum OpusNOrtoRef
+        RefSkole4 = 9
+        RefSkole5 = 11
+    End Enum
 
     ''' <summary>
     ''' Negative values mark states with no agency answer code. Ingen is 0, and 1 to 3 are the

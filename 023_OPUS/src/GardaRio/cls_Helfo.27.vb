@@ -143,7 +143,7 @@ Partial Public Class cls_HELFO
                                     dtmFoedselsdato = EDIDato(i_patient.Fields("BirthDate").Value)
                                     If Len(BStr(i_patient.Fields("PersonalNo").Value)) = 5 Then
                                         FWord = "FNR"
-                                        Fnr = Format$(i_patient.Fields("BirthDate").Value, "ddMMyy") & BStr(i_patient.Fields("PersonalNo").Value)
+                                        Fnr = VB.Format$(i_patient.Fields("BirthDate").Value, "ddMMyy") & BStr(i_patient.Fields("PersonalNo").Value)
                                     Else
                                         FWord = "FNR"
                                         Fnr = Nothing
@@ -199,7 +199,7 @@ Partial Public Class cls_HELFO
 
                         If Not rs.EOF Then
                             iRekvId = BNum(rs.Fields("ID").Value)
-                            strSendtDato = Format$(BStr(rs.Fields("Dato").Value), "Short Date")
+                            strSendtDato = VB.Format$(BStr(rs.Fields("Dato").Value), "Short Date")
                             strDiagnoseKode = BStr(rs.Fields("PasDiagnose").Value)
                             strKapittel = BStr(rs.Fields("PasICD10").Value)
                             bIsNyPasient = CBool(rs.Fields("NyPasient").Value)
@@ -298,9 +298,9 @@ Partial Public Class cls_HELFO
 
                             '1
                             If Not IsDBNull(rs.Fields("BehDato").Value) Then
-                                sKonsultasjon(1) = Format$(BStr(rs.Fields("BehDato").Value), "Short Date")
+                                sKonsultasjon(1) = VB.Format$(BStr(rs.Fields("BehDato").Value), "Short Date")
                             Else
-                                sKonsultasjon(1) = Format$(BStr(rs.Fields("Dato").Value), "Short Date")
+                                sKonsultasjon(1) = VB.Format$(BStr(rs.Fields("Dato").Value), "Short Date")
                             End If
 
                             ' A row with a tooth number takes its surfaces from Flater and keeps

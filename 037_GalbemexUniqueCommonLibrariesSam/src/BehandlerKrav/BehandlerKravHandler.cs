@@ -163,7 +163,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return TargetNext(behandlerKrav.__EnkeltregningCollection, ref _enumEnkeltregning);
         }
 
-        public void AddEnkeltregningTarget(string guid, bool? kreditering, string regningNr, DateTime? datoTid, string merknad)
+        public void AddEnkeltregningTarget(string guid, bool? kreditering, string regningNr, DateTime? datoTid, string merknad = null)
         {
             var behandlerKrav = PushBehandlerKrav();
             if (behandlerKrav.__EnkeltregningCollection == null)
@@ -224,7 +224,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return PushTarget(CurrentEnkeltregning().__Patient);
         }
 
-        public void AddPatientTarget(string familyName, string middleName, string givenName, string sex, string nationality, string ident, string identType, string identTypeKodeverk, DateTime? dateOfBirth, string arbeidstagerNorge, string phone)
+        public void AddPatientTarget(string familyName, string middleName, string givenName, string sex, string nationality, string ident, string identType, string identTypeKodeverk, DateTime? dateOfBirth, string arbeidstagerNorge, string phone = null)
         {
             var enkeltregning = CurrentEnkeltregning();
             var patient = new XmlClasses.Patient

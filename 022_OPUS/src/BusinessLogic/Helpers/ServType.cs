@@ -16,6 +16,10 @@ namespace OPUS.BusinessLogic.Helpers
     {
         Fnr,
         DNumber,
-        BirthDateAndNameOnly 
+        BirthDateAndNameOnly,
+        // 023's and 062's claim writers (IsBlockedForEea) check the EEA patient, whom only birth date and name identify
+        // and whom the coverage lock (EeaRules.IsCoverageLockActive) stops, under these names.
+        Eea = BirthDateAndNameOnly,
+        UnderCoverage = BirthDateAndNameOnly
     }
 }

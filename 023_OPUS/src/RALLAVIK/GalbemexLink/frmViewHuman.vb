@@ -1,7 +1,7 @@
 Imports OPUS
-Imports RALLAVIK.UI.General
-Imports RALLAVIK.[Global]
-Imports RALLAVIK.Main
+Imports OPUS.UI.General
+Imports OPUS.[Global]
+Imports OPUS.Main
 Imports DataDynamics.ActiveReports
 Imports System.Xml
 Imports System.Drawing.Printing
@@ -194,10 +194,10 @@ Public Class frmViewHuman
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Dim _font As New Font("Microsoft Sans Serif", 10)
         Cursor.Current = Cursors.WaitCursor
-        Dim _printDate = Properties.Resources.ResText_PrintDate & ": " & DateTime.Now.ToShortDateString
+        Dim _printDate = OPUS.UI.General.Properties.Resources.ResText_PrintDate & ": " & DateTime.Now.ToShortDateString
 
         Dim _StyleList As List(Of RowStyle) = GetStylesForVisibleColumns(_dsAppRec.Tables(0), _font)
-        Dim rptAppRecView As New rpt_Apprec(_dsAppRec, _dsAppRec.Tables(0).TableName, _StyleList)
+        Dim rptAppRecView As New GardaRio.rpt_Apprec(_dsAppRec, _dsAppRec.Tables(0).TableName, _StyleList)
         rptAppRecView.SetHeaders(_printDate)
 
         PrintUI.PrintReport(rptAppRecView, PrintType.Printer)

@@ -1,7 +1,7 @@
 Imports OPUS
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.BehandlerKrav
 Imports Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.Common
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 
 Namespace GalbemexLink
 Partial Public Class cls_HELFO
