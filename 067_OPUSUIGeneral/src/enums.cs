@@ -263,7 +263,9 @@ namespace OPUS.UI.General
 		// type) and prints the agreement's calculation with AVTALE_TIMEBEHANDLER, the agreement's profile (Laser), as
 		// modKjOrt.PrintBehAvtale prints the agreement.
 		OpusReportPreview = PrintPreview,
-		AVTALE_TIMEBEHANDLER = Laser
+		AVTALE_TIMEBEHANDLER = Laser,
+		// 062's HelfoReports prints the copy of the HELFO claim forms (the scanned claim pages) with it: the claim form type.
+		HelfoKbKopi = Trygdeskjema
 	}
 
 	/// <summary>

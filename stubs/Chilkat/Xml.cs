@@ -168,6 +168,61 @@ namespace Chilkat
             }
         }
 
+        /// <summary>LoadXml with Chilkat's autoTrim: the content of each node is trimmed when it is set.</summary>
+        public bool LoadXml2(string xml, bool autoTrim)
+        {
+            if (!LoadXml(xml))
+                return false;
+            if (autoTrim)
+                Trim(_node);
+            return true;
+        }
+
+        public int NumChildren
+        {
+            get { return _node.Children.Count; }
+        }
+
+        /// <summary>Moves the reference to the first child; false (and no move) when there is none.</summary>
+        public bool FirstChild2()
+        {
+            if (_node.Children.Count == 0)
+                return false;
+            _node = _node.Children[0];
+            return true;
+        }
+
+        /// <summary>Moves the reference to the next sibling; false (and no move) at the last one.</summary>
+        public bool NextSibling2()
+        {
+            return MoveSibling(1);
+        }
+
+        /// <summary>Moves the reference to the previous sibling; false (and no move) at the first one.</summary>
+        public bool PreviousSibling2()
+        {
+            return MoveSibling(-1);
+        }
+
+        private bool MoveSibling(int step)
+        {
+            if (_node.Parent == null)
+                return false;
+            var siblings = _node.Parent.Children;
+            int index = siblings.IndexOf(_node) + step;
+            if (index < 0 || index >= siblings.Count)
+                return false;
+            _node = siblings[index];
+            return true;
+        }
+
+        private static void Trim(Node node)
+        {
+            node.Content = node.Content.Trim();
+            foreach (Node child in node.Children)
+                Trim(child);
+        }
+
         public bool SaveXml(string path)
         {
             try

@@ -9,6 +9,8 @@ namespace OPUS.Global
         // 9005: Galbemex server, port, user id, password.
         SykMeldSettings = 9005,
         // 9006: Communicate web service address, user id, password.
-        CommunicateSykMeldSettings = 9006
+        CommunicateSykMeldSettings = 9006,
+        // 062's cls_HELFO reads the HELFO sending group (OpusSettingGroup.HELFO) that 023's cls_HELFO reads as 9005.
+        HELFO = SykMeldSettings
     }
 }

@@ -342,7 +342,9 @@ namespace OPUS.Main
         Tannlege = Dentist,
         // 023's cls_HELFO.SkrivNoAlleRegn takes the claim's practitioner per employee in the Norwegian dental type: the
         // DentalCare type under another name.
-        dental = DentalCare
+        dental = DentalCare,
+        // 062's cls_HELFO.SkrivNoAlleRegn: the same per-employee claim query as 023's dental type.
+        Project = DentalCare
     }
 
     [Serializable]

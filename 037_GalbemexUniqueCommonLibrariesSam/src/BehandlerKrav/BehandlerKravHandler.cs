@@ -319,7 +319,7 @@ namespace Galbemex.Unique.Common.Libraries.Samhandling.MessageTools_v1.Messages.
             return PushTarget(CurrentEnkeltregning().__Behandling);
         }
 
-        public void AddBehandlingTarget(string kodeEgenandel, string tilsagnTK, string sykdomListepunkt, DateTime? henvisningsDato, string henvisningsId, DateTime? operasjonsDato, int? behandlingsNr, string relatertBehandler, string moderasjonskode, string moderasjonskodeDN, string behandlingsform, string behandlingsformDN, double? egenandelHonorar, string egenandelHonorarUnit, double? refusjon, string refusjonUnit)
+        public void AddBehandlingTarget(string kodeEgenandel, string tilsagnTK, string sykdomListepunkt, DateTime? henvisningsDato, string henvisningsId, DateTime? operasjonsDato, int? behandlingsNr, string relatertBehandler, string moderasjonskode, string moderasjonskodeDN, string behandlingsform, string behandlingsformDN, double? egenandelHonorar, string egenandelHonorarUnit, double? refusjon = null, string refusjonUnit = null)
         {
             var enkeltregning = CurrentEnkeltregning();
             var behandling = new Behandling

@@ -53,5 +53,22 @@ namespace OPUS.BusinessLogic.Controllers
         {
             return new KITHDataMappingHelper().GetEmployeeIDFromXml(xml, ServType.ServProvider);
         }
+
+        /// <summary>
+        /// The response stored under this message GUID (062's rpt_HenvEpi and rpt_HenvEpiSE), read as
+        /// RemittanceController.GetRemittance reads a remittance.
+        /// </summary>
+        public Entities.RemittanceResponse GetRemittanceResponse(System.Guid guid)
+        {
+            string sql = "select * from MessageCentral where MessageGUID = @guid";
+            var parameters = new System.Collections.Generic.List<System.Data.SqlClient.SqlParameter>();
+            parameters.Add(new System.Data.SqlClient.SqlParameter("guid", guid));
+            var list = new Adapters.RemittanceResponseAdapter().ToBusiness(DA.DatabaseFactory.ExecuteDataSet(sql, null, parameters));
+            if (list.Count > 0)
+            {
+                return list[0];
+            }
+            throw new System.Exception("GUID: " + guid.ToString() + " not found in table MessageCentral");
+        }
     }
 }

@@ -32,6 +32,8 @@ namespace OPUS.Data.Main
         InformationPayment = 4194304,
         CalendarBasIs = 8388608,
         AllDirections = 16777216,
-        DBMainPatient = 33554432
+        DBMainPatient = 33554432,
+        // 062's rpt_HenvEpiSE reads the patient's CustomerNo with it: the basic patient row (as PatientHandlerBase reads it).
+        PatientNo = Basic
     }
 }

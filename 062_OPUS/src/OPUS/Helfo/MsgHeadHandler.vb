@@ -269,7 +269,7 @@ Public Class MsgHeadHandler
 
     End Sub
 
-    Public Sub AddAddress(ByVal typeId As String, ByVal streetAdr As String, ByVal postalCode As String, ByVal city As String, ByVal postBox As String, ByVal country As String, ByVal country2 As String)
+    Public Sub AddAddress(ByVal typeId As String, ByVal streetAdr As String, ByVal postalCode As String, ByVal city As String, ByVal postBox As String, Optional ByVal country As String = Nothing, Optional ByVal country2 As String = Nothing)
 
         For i = 0 To V.AdresseList.Count - 1
             tag = CType(V.AdresseList(i), String())

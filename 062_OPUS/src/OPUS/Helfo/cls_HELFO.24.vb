@@ -73,6 +73,9 @@ Partial Public Class cls_HELFO
         IS2024 = 202401
         IS2025 = 202501
         IS2026 = 202601
+        ' The HELFO form of the collective claim that SkrivNoSamleregning26 (.12) compares with: stands nowhere, a new
+        ' value (023's cls_HELFO gives its other transmission forms 1 and 2).
+        HELFO = 3
     End Enum
 
     ''' <summary>
@@ -194,6 +197,30 @@ Partial Public Class cls_HELFO
         TUFKjort = 27
 
         Tanntap = 29
+        ' Names the claim writers (.18 to .21, RALLAVIK .9, .10) read. Munntørrhet is Hyposaliviasjon (as 023's
+        ' Munntorrhet); the others stand nowhere: the next free numbers after 023's cls_HELFO (up to 56) and 007's
+        ' Norsk (30, 31) of the same RegningType column.
+        Munntørrhet = Hypo
+        H12 = 57
+        Örebro = 58
+        Tillegg = 59
+        Komplex = 60
+        Rode = 61
+        Hvite = 62
+        Rikstrygdeverket = 63
+        Risk = 64
+        TUFB = 65
+        RøntgenBestilt = 66
+        RøntgenUtført = 67
+        RøntgenBestiltF = 68
+        RøntgenUtførtF = 69
+        MAIKrK = 70
+        MAIKrT = 71
+        PRIVB = 72
+        ForebyggendeB = 73
+        RøntgenSpes = 74
+        Bridge = 75
+        Protesereparasjon = 76
 
     End Enum
 
@@ -240,6 +267,23 @@ Partial Public Class cls_HELFO
         OK = 1
         Avvist = 2
         Feil = 3
+        ' The receipt states SjekkRegningStatus (.23) returns under these names: the numbers 023's SjekkRegningStatus
+        ' returns in the same places (no link row 0, sent without answer -1, answer status 1, 2 and 3).
+        EDIAvvist = Ingen
+        Undefined = Sendt
+        EDIGodkjent = OK
+        SkjemaAvvist = Avvist
+        SkjemaGodkjent = Feil
+    End Enum
+
+    ' The orthodontic refund (RefusjonOrto) of a Bitt line that RALLAVIK .6 reads: the five lines 1 to 5 in the order
+    ' 023's cls_HELFO and 007's Norsk give them.
+    Enum OrtoRefusjonType
+        OrtoA = 1
+        OrtoB = 2
+        OrtoC = 3
+        OrtoD = 4
+        OrtoE = 5
     End Enum
 
 

@@ -177,7 +177,7 @@ Partial Public Class cls_HELFO
                                 ' as ddMMyy.
                                 If Len(BStr(rsPatient.Fields("PersonalNo").Value)) = 5 Then
                                     IdentType = "FNR"
-                                    IdentValue = Format(rsPatient.Fields("BirthDate").Value, "ddMMyy") & BStr(rsPatient.Fields("PersonalNo").Value)
+                                    IdentValue = Microsoft.VisualBasic.Format(rsPatient.Fields("BirthDate").Value, "ddMMyy") & BStr(rsPatient.Fields("PersonalNo").Value)
                                 Else
                                     IdentType = "FNR"
                                     IdentValue = Nothing
@@ -249,7 +249,7 @@ Partial Public Class cls_HELFO
 
                         TvrPostID = BNum(RS.Fields("ID").Value)
 
-                        Dim TvarselDato As String = Format(BStr(RS.Fields("Dato").Value), "Short Date")
+                        Dim TvarselDato As String = Microsoft.VisualBasic.Format(BStr(RS.Fields("Dato").Value), "Short Date")
                         Dim PasDiagnose As String = BStr(RS.Fields("PasDiagnose").Value)
                         Dim PasICD10 As String = BStr(RS.Fields("PasICD10").Value)
                         Dim NyPasi As Boolean = RS.Fields("NyPasient").Value
@@ -371,10 +371,10 @@ Partial Public Class cls_HELFO
                         'Date treated..
 
                         If Not IsDBNull(RS1.Fields("BehDato").Value) Then
-                            TxtTA(1) = Format(BStr(RS1.Fields("BehDato").Value), "Short Date")
+                            TxtTA(1) = Microsoft.VisualBasic.Format(BStr(RS1.Fields("BehDato").Value), "Short Date")
                         Else
                             'Defaults to present reg date..
-                            TxtTA(1) = Format(BStr(RS1.Fields("Dato").Value), "Short Date")
+                            TxtTA(1) = Microsoft.VisualBasic.Format(BStr(RS1.Fields("Dato").Value), "Short Date")
                         End If
 
                         ' A tooth number above 0 maps the five surface flags through Flater, and

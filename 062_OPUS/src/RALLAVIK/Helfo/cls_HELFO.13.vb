@@ -6,7 +6,7 @@ Imports VB = Microsoft.VisualBasic
 Imports Rallavik.DataAccess
 Imports Rallavik.DataAdministration
 
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports ADODB
 
 Imports vl = RALLAVIK.GalbemexLink

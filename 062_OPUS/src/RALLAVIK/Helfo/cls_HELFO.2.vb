@@ -5,7 +5,7 @@ Imports RALLAVIK.BusinessLogic.Global
 Imports RALLAVIK.BusinessLogic.Items
 Imports RALLAVIK.RallavikModule.Duplicate
 Imports RALLAVIK.BusinessLogic.Common
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports RALLAVIK.GalbemexLink.Global
 
 Imports RALLAVIK.RallavikGlobal

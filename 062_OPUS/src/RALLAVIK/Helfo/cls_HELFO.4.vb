@@ -8,7 +8,7 @@ Imports ADODB.LockTypeEnum
 Imports VB = Microsoft.VisualBasic
 Imports System.ServiceModel.Syndication
 Imports Chilkat
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports RALLAVIK.Admin.EDISubs14
 Imports RALLAVIK.Admin
 
@@ -68,14 +68,14 @@ Partial Public Class cls_HELFO
                     End If
                     QLinje.Close()
                 Else
-                    FraDate = Format(QBID!Dato, "mmyy")
+                    FraDate = VB.Format(QBID!Dato, "mmyy")
                 End If
             Else
                 ' With no Kode 22000 row, the IDs come from pubWID and pubCID and the period from
                 ' today's date.
                 BID = pubWID
                 RID = pubCID
-                FraDate = Format(DateTime.Today, "mmyy")
+                FraDate = VB.Format(DateTime.Today, "mmyy")
             End If
 
             Dim A16 As Double

@@ -1,7 +1,7 @@
 Imports System
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports RALLAVIK.UI.General.clsDataStore
 
 

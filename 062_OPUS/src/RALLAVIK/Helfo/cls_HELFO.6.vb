@@ -4,7 +4,7 @@ Imports Microsoft.Office.Interop
 Imports ActiveReports
 Imports ActiveReports.ActiveReport
 Imports System.Threading.Thread
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports System.ServiceModel
 
 Namespace OPUS.Helfo

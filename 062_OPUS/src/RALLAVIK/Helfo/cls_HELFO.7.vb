@@ -2,7 +2,7 @@ Imports Rallavik.Core
 Imports System
 Imports System.Math
 Imports VB = Microsoft.VisualBasic
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports Borland.Data.Provider
 Imports ADODB
 Imports MessageTools_v1

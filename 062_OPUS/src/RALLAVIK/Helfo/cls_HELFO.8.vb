@@ -4,7 +4,7 @@ Imports adodb
 Imports ChilkatDotNet4
 Imports System.Math
 Imports NewEDI
-Imports RALLAVIK.UI.General
+Imports OPUS.UI.General
 Imports PasientSentrisk
 
 Namespace OPUS.Helfo
