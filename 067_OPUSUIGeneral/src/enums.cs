@@ -281,7 +281,9 @@ namespace OPUS.UI.General
 		// 055's UIScheduler prints a patient's appointments as a plain report (Default, the Standard profile) and the recall
 		// reminders on the recall card's profile, 7007 (Recall_7007).
 		Default = Standard,
-		Recall_7007 = RecallCard
+		Recall_7007 = RecallCard,
+		// 062's HelfoReports prints the copy of the HELFO claim forms (the scanned claim pages) with it: the claim form type.
+		HelfoKbKopi = Trygdeskjema
 	}
 
 	/// <summary>

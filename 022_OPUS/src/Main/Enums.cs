@@ -363,7 +363,12 @@ namespace OPUS.Main
         OPUSKunde = TannlegeOPUS,
         // 056's archive list shows the queue categories and levels (its query's "university" filter) in these types.
         KeyPort = University,
-        DentalProgram = University
+        DentalProgram = University,
+        // 023's cls_HELFO.SkrivNoAlleRegn takes the claim's practitioner per employee in the Norwegian dental type: the
+        // DentalCare type under another name.
+        dental = DentalCare,
+        // 062's cls_HELFO.SkrivNoAlleRegn: the same per-employee claim query as 023's dental type.
+        Project = DentalCare
     }
 
     [Serializable]
