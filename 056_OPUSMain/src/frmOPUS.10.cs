@@ -223,6 +223,72 @@ namespace OPUS.Main
                 HandleError(ex);
             }
          }
+
+        private void OpusGlobal_ActiveEmployeeChanged(object sender, EventArgs e)
+        {
+            try
+            {
+                // in certain situations the trigger DataBinding through web serivce is called before the changes has been saved on e.g blmEmployee.SetUsers or blmEmployee.UpdatePreferences (that are called when the event EmployeeSaved is fired)
+                // Catch the cases here when employeeActorID in Opusglobal is not equal to the employeeActorId in ultracboEmployees
+
+                if (cboEmployee.SelectedValue != null)
+                {
+                    // The combo can lag behind the active employee when data binding ran before
+                    // the save; it is refilled and reselected to match.
+                    if ((int)cboEmployee.SelectedValue != _objGlobal.ActiveEmployee.ActorID)
+                    {
+                        int currentActorID = _objGlobal.ActiveEmployee.ActorID;
+                        if (currentActorID != 0)
+                        {
+                            int businessID = _objGlobal.ActiveBusiness.ActorID;
+
+                            FillEmployeeSelector(businessID, false, false);
+                            bool loadingData = _loadingData;
+                            // _loadingData is raised while setting the selection so the combo's
+                            // change handler does not treat it as a user choice, then restored to
+                            // its prior value rather than false.
+                            _loadingData = true;
+                            cboEmployee.SelectedValue = currentActorID;
+                            _loadingData = loadingData;
+                        }
+                        else
+                        {
+                            bool loadingData = _loadingData;
+                            _loadingData = true;
+                            cboEmployee.SelectedIndex = -1;
+                            _loadingData = loadingData;
+                            // Text is cleared after the guarded index change, outside the loading
+                            // flag.
+                            cboEmployee.Text = "";
+                        }
+
+                    }
+
+                    if (_objGlobal.ActiveEmployee.ActorID != 0)
+                    {
+                        RefreshEPrescriptionAfterActiveEmployeeChanged();
+                    }
+                }
+                else
+                {
+                    int currentActorID = _objGlobal.ActiveEmployee.ActorID;
+                    if (currentActorID != 0)
+                    {
+                        int businessID = _objGlobal.ActiveBusiness.ActorID;
+
+                        FillEmployeeSelector(businessID, false, false);
+                        bool loadingData = _loadingData;
+                        _loadingData = true;
+                        cboEmployee.SelectedValue = currentActorID;
+                        _loadingData = loadingData;
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 
 }

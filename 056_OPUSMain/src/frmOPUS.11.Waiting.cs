@@ -30,55 +30,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: The name 'ResetBusinessSelector' does not exist in the current context
-        private void OpusGlobal_ActiveBusinessChanged(object sender, System.EventArgs e)
-        {
-            try {
-                // Update application header
-                SetAppHeader();
-
-                ResetBusinessSelector(false);
-
-                this.SetSMSMenus();
-                
-                // Update dynamic permissions
-                this.UpdateDynamicPermissions();
-
-                // Invoice state is only refreshed when a customer is active; ActorID 0 means there
-                // is no active customer.
-                if (_objGlobal.ActiveCustomer.ActorID != 0)
-                {
-                    _objGlobal.ActiveCustomerHandler.RefreshHasInvoice();
-                    this.SetCustomerHasInvoice();
-                }
-
-                // This service call runs on every business change, even when the economy type
-                // makes its result unused.
-                bool UsingOfSIEXML = this.ClassicServiceObject.GetUsingOfSIEXML();
-                // The economy button text only changes for the SIE5-only economy type. For any
-                // other type, the caption it already had is kept.
-                if (_objGlobal.App.EconomyType == EconomyType.SIE5_UsingSIE5Only)
-                    if (UsingOfSIEXML)
-                    {
-                        this._cmdEconomy.Text = Properties.Resources.OPUS_cmdOpusEconomy_Text;
-                        this.toolTip.SetToolTip(this._cmdEconomy, Properties.Resources.OPUS_cmdOpusEconomy_Text);
-                    }
-                    else
-                    {
-                        this._cmdEconomy.Text = Properties.Resources.OPUS_cmdEconomy_Text;
-                        this.toolTip.SetToolTip(this._cmdEconomy, Properties.Resources.OPUS_cmdEconomy_Text);
-                    }
-
-                // The payment terminal menu follows the license of the newly active business, so
-                // switching business can hide it.
-                this.mnuPaymentTerminal.Visible = OpusGlobal.Instance().ActiveBusinessHandler.PayTerminalLicense;
-
-            }
-            catch (Exception err) {
-                this.HandleError(err);
-            }
-        }
-
         // waits for: The name 'RefreshActiveUserData' does not exist in the current context
         private void OpusGlobal_ActiveUserChanged(object sender, System.EventArgs e)
         {            
@@ -118,32 +69,6 @@ namespace OPUS.Main
             if (doCheckForInactivity) 
                 // Inactivity is given in minutes, but the check is done in milliseconds, so have to convert inactivityTime to milliseconds 
                 Application.AddMessageFilter(new UserInactiveMessageFilter(inactivityTime * 60 * 1000)); 
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'FillBusinessSelector' and no accessible extension method 'FillBusinessSelector' accepting a first argument of type 'frmOPUS' could be found
-        private void OpusGlobal_BusinessesRefreshed(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.FillBusinessSelector();
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'RefillEmployeeSelector' and no accessible extension method 'RefillEmployeeSelector' accepting a first argument of type 'frmOPUS' could be found
-        private void OpusGlobal_EmployeesRefreshed(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.RefillEmployeeSelector();
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
         }
 
         // waits for: 'enumCustomerChangedType' does not contain a definition for 'NewCustomer'

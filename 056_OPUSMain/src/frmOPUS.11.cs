@@ -765,5 +765,77 @@ namespace OPUS.Main
                 this.HandleError(err);
             }
         }
+
+        private void OpusGlobal_ActiveBusinessChanged(object sender, System.EventArgs e)
+        {
+            try {
+                // Update application header
+                SetAppHeader();
+
+                ResetBusinessSelector(false);
+
+                this.SetSMSMenus();
+                
+                // Update dynamic permissions
+                this.UpdateDynamicPermissions();
+
+                // Invoice state is only refreshed when a customer is active; ActorID 0 means there
+                // is no active customer.
+                if (_objGlobal.ActiveCustomer.ActorID != 0)
+                {
+                    _objGlobal.ActiveCustomerHandler.RefreshHasInvoice();
+                    this.SetCustomerHasInvoice();
+                }
+
+                // This service call runs on every business change, even when the economy type
+                // makes its result unused.
+                bool UsingOfSIEXML = this.ClassicServiceObject.GetUsingOfSIEXML();
+                // The economy button text only changes for the SIE5-only economy type. For any
+                // other type, the caption it already had is kept.
+                if (_objGlobal.App.EconomyType == EconomyType.SIE5_UsingSIE5Only)
+                    if (UsingOfSIEXML)
+                    {
+                        this._cmdEconomy.Text = Properties.Resources.OPUS_cmdOpusEconomy_Text;
+                        this.toolTip.SetToolTip(this._cmdEconomy, Properties.Resources.OPUS_cmdOpusEconomy_Text);
+                    }
+                    else
+                    {
+                        this._cmdEconomy.Text = Properties.Resources.OPUS_cmdEconomy_Text;
+                        this.toolTip.SetToolTip(this._cmdEconomy, Properties.Resources.OPUS_cmdEconomy_Text);
+                    }
+
+                // The payment terminal menu follows the license of the newly active business, so
+                // switching business can hide it.
+                this.mnuPaymentTerminal.Visible = OpusGlobal.Instance().ActiveBusinessHandler.PayTerminalLicense;
+
+            }
+            catch (Exception err) {
+                this.HandleError(err);
+            }
+        }
+
+        private void OpusGlobal_BusinessesRefreshed(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.FillBusinessSelector();
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
+
+        private void OpusGlobal_EmployeesRefreshed(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.RefillEmployeeSelector();
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
     }
 }

@@ -71,8 +71,13 @@ namespace OPUS.Main
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
             _objGlobal.ActiveUserRefreshed += OpusGlobal_ActiveUserRefreshed;
             _objGlobal.ActiveBusinessRefreshed += OpusGlobal_ActiveBusinessRefreshed;
+            _objGlobal.ActiveBusinessChanged += OpusGlobal_ActiveBusinessChanged;
+            _objGlobal.ActiveEmployeeChanged += OpusGlobal_ActiveEmployeeChanged;
+            _objGlobal.BusinessesRefreshed += OpusGlobal_BusinessesRefreshed;
+            _objGlobal.EmployeesRefreshed += OpusGlobal_EmployeesRefreshed;
 
             WireToolBar();
+            WireSelectors();
             SetPermissions();
             Translate();
         }

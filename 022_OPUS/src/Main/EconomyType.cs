@@ -46,6 +46,8 @@ namespace OPUS.Main
         NoEconomy = None,
         Classic = 33,
         // 007's frmTannlanradex reads its risk codes from CodeX in this economy (with MajorApplicationType.BookingSoftware); new.
-        CapitationWithManualFee = 34
+        CapitationWithManualFee = 34,
+        // 056's main window names its economy button after the SIE export in this type; no value in the first commit: new.
+        SIE5_UsingSIE5Only = 35
     }
 }
