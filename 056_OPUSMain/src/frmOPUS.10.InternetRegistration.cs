@@ -1,4 +1,4 @@
-// Waits for InternetPatientRegistration (the patient's own registration sent over the internet), which stands nowhere in the first commit.
+// The internet registration of the active patient (022's InternetPatientRegistration, read by InternetBookingPatientInfoAccessor): what differs from the registry card, and the update of the card.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;

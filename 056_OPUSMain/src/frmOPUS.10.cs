@@ -289,6 +289,56 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void HandleInternetRegistration(OpusGlobal opusGlobal)
+        {
+            InternetBookingPatientInfoAccessor _internetBookingPatientInfo = new InternetBookingPatientInfoAccessor(opusGlobal.App.Country);
+
+            String patientId = ((MainActor)opusGlobal.ActiveCustomer).DisplayedPersonalNo;
+            Customer customer = opusGlobal.ActiveCustomer;
+            InternetPatientSearchCriteria patientCriteria = new InternetPatientSearchCriteria
+            {
+                BirthDate = ((MainActor)customer).BirthDate,
+                ExtraDigits = ((MainActor)customer).PersonalNo,
+                FirstName = ((MainActor)customer).FirstName,
+                LastName = ((MainActor)customer).LastName,
+                Email = ((Actor)customer).Email,
+                Address1 = ((Actor)customer).Address1,
+                Address2 = ((Actor)customer).Address2,
+                PostalCode = ((Actor)customer).PostalCode,
+                MobilePhoneNumber = ((Actor)customer).PhoneMobile,
+                DisplayedPersonalNumber = ((MainActor)customer).DisplayedPersonalNo
+            };
+
+            InternetPatientRegistration patientRegistration = _internetBookingPatientInfo.GetRegistration(patientCriteria);
+            if (patientRegistration != null)
+            {
+                if (IsInternetRegistrationDifferent(patientRegistration, opusGlobal.ActiveCustomer))
+                {
+                    // With address protection the registration is discarded unseen, so protected
+                    // details are never shown in the dialog or written to the registry card.
+                    if (AddressProtection.HasAddressProtection(opusGlobal.ActiveCustomer.AddressProtection))
+                    {
+                        // Returning here skips the common delete below, so this branch must delete
+                        // on its own.
+                        _internetBookingPatientInfo.DeleteRegistration(patientRegistration.PatientId);
+
+                        return;
+                    }
+
+                    if (ConfirmRegisterCardImport(patientRegistration, opusGlobal.ActiveCustomer, opusGlobal))
+                    {
+                        UpdateRegistryCard(patientRegistration, opusGlobal.ActiveCustomer.ActorID, opusGlobal.ActiveUser.UserID, opusGlobal);
+
+                        opusGlobal.RefreshActiveCustomer(this);
+                    }
+                }
+
+                // The registration is deleted whether the user accepted or declined the import,
+                // and also when it matched, so each online registration is offered only once.
+                _internetBookingPatientInfo.DeleteRegistration(patientRegistration.PatientId);
+            }
+        }
     }
 
 }
