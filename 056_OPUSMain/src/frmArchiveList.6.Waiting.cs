@@ -11,7 +11,7 @@ namespace OPUS.Main
 {
     public partial class frmArchiveList : frmBase
     {
-        // waits for: 'UIScheduler' does not contain a definition for 'printRecallReminder'
+        // waits for: 'UIScheduler' does not contain a definition for 'printRecallReminder' and no accessible extension method 'printRecallReminder' accepting a first argument of type 'UIScheduler' could be found
         private void mnuRecallReminder_Click(object sender, EventArgs e)
         {
             try

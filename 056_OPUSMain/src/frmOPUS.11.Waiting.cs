@@ -30,7 +30,7 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: The name 'RefreshActiveUserData' does not exist in the current context
+        // waits for: 'frmOPUS' does not contain a definition for 'RefreshCustomerMenu' and no accessible extension method 'RefreshCustomerMenu' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_ActiveUserChanged(object sender, System.EventArgs e)
         {            
             try {
@@ -266,7 +266,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'RefreshActiveEmployeeData' does not exist in the current context
+        // waits for: RefreshActiveEmployeeData, which waits itself
         private void OpusGlobal_ActiveEmployeeRefreshed(object sender, System.EventArgs e)
         {
             // The flag is set before the refresh, so it stays true even when refreshing the
@@ -282,7 +282,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenWaitingList' does not exist in the current context
+        // waits for: OpenWaitingList, which waits itself
         private void OpusGlobal_OpenWaitingListPatient(object sender, OpusFormEventArgs e)
         {
             try
@@ -295,7 +295,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008List' and no accessible extension method 'OpenTVR2008List' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenTVR2008List, which waits itself
         private void OpusGlobal_OpenSeTVR2008List(object sender, OpenTVR008ListEventArgs e)
         {
             try
@@ -308,7 +308,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeTVR2008ToothPosition' and no accessible extension method 'OpenSeTVR2008ToothPosition' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenSeTVR2008ToothPosition, which waits itself
         private System.Data.DataTable OpusGlobal_OpenSeTVR2008ToothPosition(object sender, OpusSeTVR2008ToothPositionEventArgs e)
         {
             try
@@ -323,7 +323,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeDentalCareContract' and no accessible extension method 'OpenSeDentalCareContract' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenSeDentalCareContract, which waits itself
         private OpusDialogResult OpusGlobal_OpenSeDentalCareContract(object sender)
         {
             try
@@ -338,7 +338,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ValidateRequest' and no accessible extension method 'ValidateRequest' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: ValidateRequest, which waits itself
         private object OpusGlobal_ValidateRequest(object sender, OpusTVR2008ValidateRequestEventArgs e)
         {
             try
@@ -352,7 +352,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'CheckOpenWindow' and no accessible extension method 'CheckOpenWindow' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: CheckOpenWindow, which waits itself
         /// <summary>
         /// Check if window exists and wants to prevent opening of windows 
         /// ex: Conv. in conditions, Encounter in declaration.
@@ -372,13 +372,13 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'SetCustomerStatus' does not exist in the current context
+        // waits for: SetCustomerStatus, which waits itself
         private void OpusGlobal_CustomerHasWaitingList(object sender, EventArgs e)
         {
             SetCustomerStatus();
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'CheckNecessaryFKParameters' and no accessible extension method 'CheckNecessaryFKParameters' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: CheckNecessaryFKParameters, which waits itself
         private void OpusGlobal_CheckNecessaryFKParameters(object sender, System.EventArgs e)
         {
             try
@@ -391,7 +391,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeTVR2008Conditions' and no accessible extension method 'OpenSeTVR2008Conditions' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenSeTVR2008Conditions, which waits itself
         private void OpusGlobal_OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
         {
             try
@@ -404,7 +404,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenCertificateList' and no accessible extension method 'OpenCertificateList' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenCertificateList, which waits itself
         private void OpusGlobal_OpenCertificateList(object sender, EventArgs e)
         {
             try
@@ -417,7 +417,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenCertificate' and no accessible extension method 'OpenCertificate' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenCertificate, which waits itself
         private void OpusGlobal_OpenCertificate(object sender, EventArgs e)
         {
             try

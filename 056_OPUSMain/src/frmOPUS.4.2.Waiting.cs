@@ -146,25 +146,25 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'OpenChildDentalCare' does not exist in the current context
+        // waits for: OpenChildDentalCare, which waits itself
         private void mnuChildrensDentalCare_Click(object sender, EventArgs e)
         {
             OpenChildDentalCare();
         }
 
-        // waits for: The name 'OpenToolsImportPatPopulationRegister' does not exist in the current context
+        // waits for: OpenToolsImportPatPopulationRegister, which waits itself
         private void mnuPopulationRegister_Click(object sender, EventArgs e)
         {
             OpenToolsImportPatPopulationRegister();
         }
 
-        // waits for: The name 'OpenToolsImportPatOpus' does not exist in the current context
+        // waits for: OpenToolsImportPatOpus, which waits itself
         private void mnuPatientData1_Click(object sender, EventArgs e)
         {
             OpenToolsImportPatOpus();
         }
 
-        // waits for: The name 'OpenToolsExportPatOpus' does not exist in the current context
+        // waits for: OpenToolsExportPatOpus, which waits itself
         private void mnuPatientData2_Click(object sender, EventArgs e)
         {
             OpenToolsExportPatOpus();
@@ -172,7 +172,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'OpenWaitingList' does not exist in the current context
+        // waits for: OpenWaitingList, which waits itself
         private void mnuPatientWaitingList_Click(object sender, EventArgs e)
         {
             OpenWaitingList(false);

@@ -112,7 +112,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'Logout' does not exist in the current context
+        // waits for: 'Permission' does not contain a definition for 'Unlock'
         private bool OpusGlobal_UnLockPatient(int patientId)
         {
             try
@@ -714,7 +714,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'OpenRecallUpdate' does not exist in the current context
+        // waits for: OpenRecallUpdate, which waits itself
         private string OpusGlobal_OpenRecallUpdate(object sender, OPUS.Global.OpusRecallEventArgs e)
         {
             try

@@ -28,7 +28,7 @@ namespace OPUS.Main
             OpenInfoChannel();
         }
 
-        // waits for: The name 'BalanceLoadType' does not exist in the current context
+        // waits for: The name 'OpenInitialBalance' does not exist in the current context
         private void mnuTreatmentPeriodTVR2008_Click(object sender, EventArgs e)
         {
             OpenInitialBalance(BalanceLoadType.TVR2008);
@@ -123,7 +123,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'BalanceLoadType' does not exist in the current context
+        // waits for: The name 'OpenInitialBalance' does not exist in the current context
         private void mnuTreatmentPeriod2_Click(object sender, EventArgs e)
         {
             OpenInitialBalance(BalanceLoadType.InheritedBalance2);
@@ -152,7 +152,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'appActive' does not exist in the current context
+        // waits for: 'Permission' does not contain a definition for 'No2'
         private void CheckDisableClipboard()
         {
             try
@@ -665,7 +665,7 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The name 'OpenExternalService' does not exist in the current context
+        // waits for: OpenExternalService, which waits itself
         /// <summary>
         /// Open external services under ALVENIA
         /// </summary>
@@ -676,31 +676,31 @@ namespace OPUS.Main
             OpenExternalService();
         }
 
-        // waits for: The name 'OpenAuthorizationAssignment' does not exist in the current context
+        // waits for: OpenAuthorizationAssignment, which waits itself
         private void mnuAuthorizationAssignment_Click(object sender, EventArgs e)
         {
             OpenAuthorizationAssignment();
         }
 
-        // waits for: The name 'CheckDisableClipboard' does not exist in the current context
+        // waits for: CheckDisableClipboard, which waits itself
         private void frmOPUS_Paint(object sender, PaintEventArgs e)
         {
             CheckDisableClipboard();
         }
 
-        // waits for: The name 'OpenPredefinedMacros' does not exist in the current context
+        // waits for: OpenPredefinedMacros, which waits itself
         private void mnuEditMacros_Click(object sender, EventArgs e)
         {
             OpenPredefinedMacros();
         }
 
-        // waits for: The name 'OpenEprescriptionCreateNew' does not exist in the current context
+        // waits for: OpenEprescriptionCreateNew, which waits itself
         private void mnuCreateEprescription_Click(object sender, EventArgs e)
         {
             OpenEprescriptionCreateNew();
         }
 
-        // waits for: The name 'OpenEPrescriptionHistory' does not exist in the current context
+        // waits for: OpenEPrescriptionHistory, which waits itself
         private void mnuViewEPrescriptionHistory_Click(object sender, EventArgs e)
         {
             OpenEPrescriptionHistory();

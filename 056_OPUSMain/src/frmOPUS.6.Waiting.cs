@@ -331,29 +331,6 @@ namespace OPUS.Main
                                                                    auditEventName, AuditSeverity.Info, comment));
         }
 
-        // waits for: The name 'OpenDentalRecord' does not exist in the current context
-        /// <summary>
-        /// Moves the work to the form's thread. Exceptions from OpenDentalRecord are shown in a
-        /// message box instead of reaching the poller.
-        /// </summary>
-        private void UpdateJournal()
-        {
-            if (InvokeRequired)
-            {
-                Invoke((MethodInvoker)delegate { UpdateJournal(); });
-                return;
-            }
-
-            try
-            {
-                OpenDentalRecord();
-            }
-            catch (Exception err)
-            {
-                MessageBox.Show(err.ToString());
-            }
-        }
-
         // waits for: 'EprescriptionErrorCode' does not contain a definition for 'UnableToCommunicateWithMessageService'
         private void HandleEPrescriptionResponse(Response response, string fmUserName)
         {
@@ -685,20 +662,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'UpdateJournal' does not exist in the current context
-        /// <summary>
-        /// The dental record is refreshed only when a Journal form is open.
-        /// </summary>
-        private void pollerController_RecordsAdded(object sender, EventArgs e)
-        {
-            Form frmJournal = GetOpenedForm(typeof(Journal));
-            if (frmJournal != null)
-            {
-                UpdateJournal();
-            }
-        }
-
-        // waits for: The name 'EreceptNorwayStartInbox' does not exist in the current context
+        // waits for: EreceptNorwayStartInbox, which waits itself
         private void mnuEreceptNorwayStartInbox_Click(object sender, EventArgs e)
         {
             EreceptNorwayStartInbox();

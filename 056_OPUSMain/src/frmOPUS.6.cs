@@ -362,5 +362,38 @@ namespace OPUS.Main
         #region Timer event for AutoReading
         #endregion
 
+        /// <summary>
+        /// Moves the work to the form's thread. Exceptions from OpenDentalRecord are shown in a
+        /// message box instead of reaching the poller.
+        /// </summary>
+        private void UpdateJournal()
+        {
+            if (InvokeRequired)
+            {
+                Invoke((MethodInvoker)delegate { UpdateJournal(); });
+                return;
+            }
+
+            try
+            {
+                OpenDentalRecord();
+            }
+            catch (Exception err)
+            {
+                MessageBox.Show(err.ToString());
+            }
+        }
+
+        /// <summary>
+        /// The dental record is refreshed only when a Journal form is open.
+        /// </summary>
+        private void pollerController_RecordsAdded(object sender, EventArgs e)
+        {
+            Form frmJournal = GetOpenedForm(typeof(Journal));
+            if (frmJournal != null)
+            {
+                UpdateJournal();
+            }
+        }
     }
 }

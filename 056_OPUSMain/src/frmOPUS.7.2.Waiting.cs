@@ -443,7 +443,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'CreatePatientSelectionInfo' does not exist in the current context
+        // waits for: CreatePatientSelectionInfo, which waits itself
         /// <summary>
         /// Order matters. An open eRA window is only activated. A logged-in controller opens the
         /// selected patient. In every other case, including a missing controller, a login is
@@ -481,7 +481,7 @@ namespace OPUS.Main
             LoginToEPrescriptionFinland();
         }
 
-        // waits for: The name 'UnregisteredPrescriptionFound' does not exist in the current context
+        // waits for: BackgroundTask_SyncEArchiveFromPrescriptionController, which waits itself
         /// <summary>
         /// Handlers are attached with +=, so calling this again on the same controller attaches
         /// each one a second time. The two SyncEArchive delegates are assigned and replace any
@@ -500,7 +500,7 @@ namespace OPUS.Main
             _finnishEPrescriptionController.ClearSessionErrorMessageInfo();
         }
 
-        // waits for: The name 'EprescriptionNorwayStartPolling' does not exist in the current context
+        // waits for: EprescriptionNorwayStartPolling, which waits itself
         private void StartEPrescriptionNorway()
         {
             // Set before the checks so that any failure is shown to the user.
@@ -512,7 +512,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'EprescriptionNorwayStartPolling' does not exist in the current context
+        // waits for: EprescriptionNorwayStartPolling, which waits itself
         public void EprescriptionNorwayStartPollingNotOpenFM(object sender, System.EventArgs e)
         {
             // skal bare gå hvis FM er i bruk

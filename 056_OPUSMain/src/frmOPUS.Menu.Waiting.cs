@@ -403,7 +403,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmTVR2008List' is a variable but is used like a type
+        // waits for: 'UISeTVR2008' does not contain a definition for 'GetTVRListForm' and no accessible extension method 'GetTVRListForm' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Claims - ListView.
         /// </summary>
@@ -638,7 +638,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase' and no accessible extension method 'DeleteDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: DeleteDatabase, which waits itself
         /// <summary>
         /// Handles the Click-event for the <c>mnuDeleteDatabase</c> control.
         /// </summary>
@@ -647,7 +647,7 @@ namespace OPUS.Main
             this.DeleteDatabase();
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'DetachAttachDatabase' and no accessible extension method 'DetachAttachDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: DetachAttachDatabase, which waits itself
         /// <summary>
         /// Handles the Click-event for the <c>mnuDetachAttachDatabase</c> control.
         /// </summary>
@@ -656,7 +656,7 @@ namespace OPUS.Main
             this.DetachAttachDatabase();
         }
 
-        // waits for: The name 'OpenMunicipalityTypeSupport' does not exist in the current context
+        // waits for: OpenMunicipalityTypeSupport, which waits itself
         private void mnuMunicipalityTypeSupport_Click(object sender, EventArgs e)
         {
             OpenMunicipalityTypeSupport();

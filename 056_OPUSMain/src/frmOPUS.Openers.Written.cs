@@ -91,6 +91,12 @@ namespace OPUS.Main
             }
         }
 
+        /// <summary>The record of the active customer, as the menus open it (UpdateJournal's form).</summary>
+        private void OpenDentalRecord()
+        {
+            OpenDentalRecord(false, ElderixJournalFunction.View, -1, Guid.Empty, -1);
+        }
+
         private void OpenDentalRecordElderix(bool isStartedFromElderix, ElderixJournalFunction function, int id, Guid guid, int value)
         {
             OpenDentalRecord(isStartedFromElderix, function, id, guid, value);

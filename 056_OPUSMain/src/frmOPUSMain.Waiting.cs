@@ -207,7 +207,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The type or namespace name 'frmCfgAccLink' could not be found
+        // waits for: 'frmCfgAccLink' does not contain a definition for 'CreateAccountsAccordingToStandard' and no accessible extension method 'CreateAccountsAccordingToStandard' accepting a first argument of type 'frmCfgAccLink' could be found
         private void UpdateAccountsToNorwegianStandard(bool onlyUpdate = false)
         {
             var externalServiceFetcher = new ExternalServiceFetcher();
@@ -294,7 +294,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'PerformLogout' does not exist in the current context
+        // waits for: ElderixDisableCustomerChangeInV7, which waits itself
         private void V8RunCommand(string command)
         {
             if (string.IsNullOrEmpty(command))
@@ -363,7 +363,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'FillBusinessSelector' does not exist in the current context
+        // waits for: The name 'SetBusinessSelector' does not exist in the current context
         /// <summary>
         /// Selects the business and employee in V7. Will also fill the respective dropdown.
         /// </summary>
@@ -382,7 +382,7 @@ namespace OPUS.Main
         }
 
 
-        // waits for: The name 'OpenAbout' does not exist in the current context
+        // waits for: The name 'OpenActiveCompanyInfo' does not exist in the current context
         /// <summary>
         /// Runs the Elderix function.
         /// </summary>
@@ -1051,7 +1051,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'V8RunCommand' does not exist in the current context
+        // waits for: V8RunCommand, which waits itself
         /// <summary>
         /// Executes the command from elderix.
         /// </summary>
@@ -1073,7 +1073,7 @@ namespace OPUS.Main
             V8RunCommand(command);
         }
 
-        // waits for: The name 'ElderixSelectBusinessEmployee' does not exist in the current context
+        // waits for: ElderixSelectBusinessEmployee, which waits itself
         /// <summary>
         /// Selects the customer in V7 if one is present. Also select business and employee.
         /// </summary>

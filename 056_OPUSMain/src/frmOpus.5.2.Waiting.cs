@@ -177,7 +177,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'UpdateTranslations' does not exist in the current context (frmChangeLanguage builds in 032)
+        // waits for: The name 'UpdateTranslations' does not exist in the current context
         /// <summary>
         /// The chosen culture is passed by ref and replaced by the dialog. The setting is saved
         /// only when it differs from the stored one, so the choice persists across restarts. The
@@ -225,7 +225,7 @@ namespace OPUS.Main
             OpenPlannerEmployee();
         }
 
-        // waits for: 'ElderixJournalFunction' does not contain a definition for 'OpenJournalForPrint'
+        // waits for: 'Journal' does not contain a definition for 'PrintJournal' and no accessible extension method 'PrintJournal' accepting a first argument of type 'Journal' could be found
         /// <summary>
         /// After opening the record for printing, the open Journal form is found by type and
         /// printed; if no Journal is open, nothing prints.
@@ -290,7 +290,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'BalanceLoadType' does not exist in the current context
+        // waits for: The name 'OpenInitialBalance' does not exist in the current context
         private void mnuInitialComp2008_Click(object sender, EventArgs e)
         {
             OpenInitialBalance(BalanceLoadType.ForTVR2008);
@@ -337,7 +337,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'OpenSMSMultipleAppointments' does not exist in the current context
+        // waits for: OpenSMSMultipleAppointments, which waits itself
         private void mnuSMSMultipleAppointments_Click(object sender, EventArgs e)
         {
             try
@@ -352,31 +352,31 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'BackupDatabase' does not exist in the current context
+        // waits for: BackupDatabase, which waits itself
         private void mnuBackupDatabase_Click(System.Object sender, System.EventArgs e)
         {
             BackupDatabase();
         }
 
-        // waits for: The name 'RestoreDatabase' does not exist in the current context
+        // waits for: RestoreDatabase, which waits itself
         private void mnuRestoreDatabase_Click(System.Object sender, System.EventArgs e)
         {
             RestoreDatabase();
         }
 
-        // waits for: The name 'OpenAppointmentBookTexts' does not exist in the current context
+        // waits for: OpenAppointmentBookTexts, which waits itself
         private void mnuAppointmentBookTexts_Click(object sender, EventArgs e)
         {
             OpenAppointmentBookTexts();
         }
 
-        // waits for: The name 'OpenPredefinedBookings' does not exist in the current context
+        // waits for: OpenPredefinedBookings, which waits itself
         private void mnuPredefinedBookings_Click(object sender, EventArgs e)
         {
             OpenPredefinedBookings();
         }
 
-        // waits for: The name 'PrintPersonalData' does not exist in the current context
+        // waits for: PrintPersonalData, which waits itself
         private void PrintPersonalDataActPrintOut()
         {
             try {
@@ -392,19 +392,19 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenTVR2008List' does not exist in the current context
+        // waits for: OpenTVR2008List, which waits itself
         private void mnuFKTVR2008List_Click(object sender, EventArgs e)
         {
             OpenTVR2008List(new OpenTVR008ListEventArgs(false, "", false));
         }
 
-        // waits for: The name 'OpenDentalCareContract2008List' does not exist in the current context
+        // waits for: OpenDentalCareContract2008List, which waits itself
         private void mnuDentalCareContract2008list_Click(object sender, EventArgs e)
         {
           OpenDentalCareContract2008List(sender, e);
         }
 
-        // waits for: The name 'PrintPersonalDataActPrintOut' does not exist in the current context
+        // waits for: PrintPersonalDataActPrintOut, which waits itself
         private void mnuPersDataActPrOut_Click(System.Object sender, System.EventArgs e)
         {
             PrintPersonalDataActPrintOut();
