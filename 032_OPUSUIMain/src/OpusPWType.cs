@@ -23,6 +23,9 @@ namespace OPUS.UI.Main
         cPW_Super_Oms = Business3,
         cPW_Super_FimaKort = Business4,
         cPW_Login = Login,
-        cPW_CompanyWorker = BusinessEmployee
+        cPW_CompanyWorker = BusinessEmployee,
+        // 056's main window asks the active provider's password and the prescription password under these names.
+        ActiveEmployee = Employee,
+        Prescription = EmployeeEPrescription
     }
 }

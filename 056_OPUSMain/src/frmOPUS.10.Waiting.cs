@@ -143,23 +143,6 @@ namespace OPUS.Main
             return result;    
         }
 
-        // waits for: 'Permission' does not contain a definition for 'DeleteItem'
-        private void ApplyHomeActorPermissions()
-        {
-            permissionProvider.SetEntity(_cmdPatient, Entity.Patient);
-            permissionProvider.SetPermission(_cmdPatient, Permission.Create);
-            permissionProvider.SetState(_cmdPatient, true);
-
-            permissionProvider.SetEntity(mnuRegCard, Entity.Patient);
-            permissionProvider.SetPermission(mnuRegCard, Permission.Create);
-            permissionProvider.SetState(mnuRegCard, true);
-
-            permissionProvider.SetEntity(mnuPatient, Entity.Patient);
-            permissionProvider.SetPermission(mnuPatient, Permission.DeleteItem);
-            permissionProvider.SetState(mnuPatient, true);
-            permissionProvider.ApplyPermissions();
-        }
-
 
         // waits for: The name 'ChangePatientImaging' does not exist in the current context
         private void PatientActivated(bool v8CustomerChange)

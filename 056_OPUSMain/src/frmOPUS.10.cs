@@ -339,6 +339,22 @@ namespace OPUS.Main
                 _internetBookingPatientInfo.DeleteRegistration(patientRegistration.PatientId);
             }
         }
+
+        private void ApplyHomeActorPermissions()
+        {
+            permissionProvider.SetEntity(_cmdPatient, Entity.Patient);
+            permissionProvider.SetPermission(_cmdPatient, Permission.Create);
+            permissionProvider.SetState(_cmdPatient, true);
+
+            permissionProvider.SetEntity(mnuRegCard, Entity.Patient);
+            permissionProvider.SetPermission(mnuRegCard, Permission.Create);
+            permissionProvider.SetState(mnuRegCard, true);
+
+            permissionProvider.SetEntity(mnuPatient, Entity.Patient);
+            permissionProvider.SetPermission(mnuPatient, Permission.DeleteItem);
+            permissionProvider.SetState(mnuPatient, true);
+            permissionProvider.ApplyPermissions();
+        }
     }
 
 }

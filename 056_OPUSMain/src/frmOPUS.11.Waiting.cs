@@ -121,25 +121,6 @@ namespace OPUS.Main
             ToggleEconomyButton();
         }
 
-        // waits for: 'OpusPWType' does not contain a definition for 'ActiveEmployee'
-        private bool OpusGlobal_CheckActiveUserPassword()
-        {
-            bool bRetVal = false;
-            try
-            {
-                UIMain ui = new UIMain();
-
-                bRetVal = ui.CheckPassword(OpusPWType.ActiveEmployee);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                bRetVal = false;
-            }
-
-            return bRetVal;
-        }
-
         // waits for: 'Permission' does not contain a definition for 'LogInAddressProtectedPatient'
         private bool OpusGlobal_AddressProtectionLogin(int actorID)
         {

@@ -837,5 +837,23 @@ namespace OPUS.Main
                 this.HandleError(err);
             }
         }
+
+        private bool OpusGlobal_CheckActiveUserPassword()
+        {
+            bool bRetVal = false;
+            try
+            {
+                UIMain ui = new UIMain();
+
+                bRetVal = ui.CheckPassword(OpusPWType.ActiveEmployee);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                bRetVal = false;
+            }
+
+            return bRetVal;
+        }
     }
 }

@@ -837,6 +837,7 @@ namespace OPUS.Main
             this.mnuPatient.Name = "mnuPatient";
             this.mnuPatient.Size = new Size(111, 22);
             this.mnuPatient.Text = "Patient";
+            this.mnuPatient.Click += new System.EventHandler(mnuPatient_Click);
             //
             // mnuDigitalImaging
             //
@@ -910,6 +911,7 @@ namespace OPUS.Main
             this.mnuPatientData2.Name = "mnuPatientData2";
             this.mnuPatientData2.Size = new Size(137, 22);
             this.mnuPatientData2.Text = "Patient data";
+            this.mnuPatientData2.Click += new System.EventHandler(mnuPatientData2_Click);
             //
             // mnuDentiGroup1
             //
@@ -1135,6 +1137,7 @@ namespace OPUS.Main
             this.mnuPrescriptionLists.Name = "mnuPrescriptionLists";
             this.mnuPrescriptionLists.Size = new Size(239, 22);
             this.mnuPrescriptionLists.Text = "Prescription lists";
+            this.mnuPrescriptionLists.Click += new System.EventHandler(mnuPrescriptionLists_Click);
             //
             // mnuReportTexts
             //

@@ -164,12 +164,6 @@ namespace OPUS.Main
             OpenToolsImportPatOpus();
         }
 
-        // waits for: OpenToolsExportPatOpus, which waits itself
-        private void mnuPatientData2_Click(object sender, EventArgs e)
-        {
-            OpenToolsExportPatOpus();
-        }
-
 
 
         // waits for: OpenWaitingList, which waits itself

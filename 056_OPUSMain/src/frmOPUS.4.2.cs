@@ -1101,6 +1101,11 @@ namespace OPUS.Main
             // was already set. It is not reached when the close is cancelled above.
             EprescriptionClose();
         }
+
+        private void mnuPatientData2_Click(object sender, EventArgs e)
+        {
+            OpenToolsExportPatOpus();
+        }
     }
 
 }

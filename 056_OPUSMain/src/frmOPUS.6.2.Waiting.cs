@@ -332,13 +332,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'OpusPWType' does not contain a definition for 'Prescription'
-        private bool CheckPassword()
-        {
-            UI.Main.UIMain main = new UI.Main.UIMain();
-            return main.CheckPassword(UI.Main.OpusPWType.Prescription, -1, "-1", -1, "-1");
-        }
-
         // waits for: The name 'ExternalServices' does not exist in the current context
         private void OpenEPrescriptionHistory()
         {

@@ -431,5 +431,11 @@ namespace OPUS.Main
             }
             base.WndProc(ref m);
         }
+
+        private bool CheckPassword()
+        {
+            UI.Main.UIMain main = new UI.Main.UIMain();
+            return main.CheckPassword(UI.Main.OpusPWType.Prescription, -1, "-1", -1, "-1");
+        }
     }
 }

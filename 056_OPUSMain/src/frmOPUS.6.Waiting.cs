@@ -529,14 +529,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'ModelListType' does not contain a definition for 'PreblockList'
-        private void mnuPrescriptionLists_Click(object sender, EventArgs e)
-        {
-            //Open Module Admin - tab BOOKING
-            Msg.Instance().PostMessage(this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PreblockList), MessageQueues.Default);
-            RefreshAllForms();
-        }
-
         // waits for: The name 'OpenChildAllowanceReport' does not exist in the current context
         private void mnuChildAllowanceReport_Click(object sender, EventArgs e)
         {

@@ -395,5 +395,12 @@ namespace OPUS.Main
                 UpdateJournal();
             }
         }
+
+        private void mnuPrescriptionLists_Click(object sender, EventArgs e)
+        {
+            //Open Module Admin - tab BOOKING
+            Msg.Instance().PostMessage(this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PreblockList), MessageQueues.Default);
+            RefreshAllForms();
+        }
     }
 }

@@ -174,14 +174,10 @@ namespace OPUS.Main
             this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
             // line 836
             this.mnuTools.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
-            // line 887
-            this.mnuPatient.Click += new System.EventHandler(mnuPatient_Click);
             // line 940
             this.mnuPatientData1.Click += new System.EventHandler(mnuPatientData1_Click);
             // line 949
             this.mnuPopulationRegister.Click += new System.EventHandler(mnuPopulationRegister_Click);
-            // line 963
-            this.mnuPatientData2.Click += new System.EventHandler(mnuPatientData2_Click);
             // line 971
             this.mnuDentiGroup1.Click += new System.EventHandler(mnuDentiGroup1_Click);
             // line 985
@@ -200,8 +196,6 @@ namespace OPUS.Main
             this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
             // line 1184
             this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
-            // line 1198
-            this.mnuPrescriptionLists.Click += new System.EventHandler(mnuPrescriptionLists_Click);
             // line 1213
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             // line 1260

@@ -201,22 +201,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenExportForm' does not exist in the current context
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuToolsExportPatOpus</c> control.
-        /// </summary>
-        private void OpenToolsExportPatOpus()
-        {
-            try
-            {
-                OpenExportForm();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
 
         // waits for: The type or namespace name 'RecallUI' could not be found
         /// <summary>

@@ -827,6 +827,21 @@ namespace OPUS.Main
                 return DialogResult.Cancel;
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuToolsExportPatOpus</c> control.
+        /// </summary>
+        private void OpenToolsExportPatOpus()
+        {
+            try
+            {
+                OpenExportForm();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
     #endregion frmOPUS
 }

@@ -409,5 +409,45 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+    
+        /// <summary>
+        /// Tools > Correction > Patient: deletes the active customer, registered by mistake, after the user confirms the three
+        /// texts the program keeps for it (OPUS_msgDeletePatientIncorrectRegistration1-3); the main window then has no
+        /// active customer. A refusal of the server shows OPUS_msgCouldNotDeletePatient_Text.
+        /// </summary>
+        private void DeletePatient()
+        {
+            string question = string.Format("{0} {1}\n{2}\n{3}", Properties.Resources.OPUS_msgDeletePatientIncorrectRegistration1_Text,
+                ((MainActor)_objGlobal.ActiveCustomer).DisplayedName, Properties.Resources.OPUS_msgDeletePatientIncorrectRegistration2_Text,
+                Properties.Resources.OPUS_msgDeletePatientIncorrectRegistration3_Text);
+            if (UI.General.UserMessage.ShowQuestion(question) != DialogResult.Yes)
+                return;
+            if (_objGlobal.MainWebService.DeletePatient(_objGlobal.ActiveCustomer.ActorID))
+                ClearActiveCustomer();
+            else
+                UI.General.UserMessage.ShowWarning(Properties.Resources.OPUS_msgCouldNotDeletePatient_Text);
+        }
+
+        /// <summary>Leaves the main window without an active customer (OpusGlobal's customer 0); false when a screen refuses it.</summary>
+        private bool ClearActiveCustomer()
+        {
+            return _objGlobal.ChangeActiveCustomer(this, 0, false, true);
+        }
+
+        /// <summary>Tools > Export > Patient data: the export window (frmExport) for the active patient.</summary>
+        private void OpenExportForm()
+        {
+            if (!_objGlobal.CheckIfCustomerIsSelected(ActorType.Patient))
+                return;
+            var actors = new System.Data.DataSet();
+            System.Data.DataTable table = actors.Tables.Add("Actors");
+            table.Columns.Add("ActorID", typeof(int));
+            table.Columns.Add("DisplayedName", typeof(string));
+            table.Rows.Add(_objGlobal.ActiveCustomer.ActorID, ((MainActor)_objGlobal.ActiveCustomer).DisplayedName);
+            using (var frm = new frmExport(actors))
+            {
+                frm.ShowDialog(this);
+            }
+        }
     }
 }

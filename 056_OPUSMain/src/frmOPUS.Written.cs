@@ -64,6 +64,7 @@ namespace OPUS.Main
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
             _objGlobal.CheckBusinessPassword = OpusGlobal_CheckBusinessPassword;
+            _objGlobal.CheckActiveUserPassword = OpusGlobal_CheckActiveUserPassword;
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;

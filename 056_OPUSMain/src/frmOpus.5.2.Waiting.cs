@@ -72,21 +72,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'DeletePatient' does not exist in the current context
-        private void mnuPatient_Click(System.Object sender, System.EventArgs e)
-        {
-            try {
-                // Delete runs only when a customer is selected; the check handles the no-selection
-                // case itself.
-                if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Customer)) {
-                    DeletePatient();
-                }
-            }
-            catch (Exception ex) {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenAutoReaderReadFile' does not exist in the current context
         private void mnuReadFile_Click(System.Object sender, System.EventArgs e)
         {

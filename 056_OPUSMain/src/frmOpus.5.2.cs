@@ -882,5 +882,19 @@ namespace OPUS.Main
         {
             OpenWordProcessor();
         }
+
+        private void mnuPatient_Click(System.Object sender, System.EventArgs e)
+        {
+            try {
+                // Delete runs only when a customer is selected; the check handles the no-selection
+                // case itself.
+                if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.Customer)) {
+                    DeletePatient();
+                }
+            }
+            catch (Exception ex) {
+                HandleError(ex);
+            }
+        }
     }
 }

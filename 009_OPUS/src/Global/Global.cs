@@ -54,7 +54,11 @@ namespace OPUS.Global
         FKTvr2008Changed = 11,
         EmergencyLoginActivated = 12,
         // new: 018's frmSeFKPatientActor tells the main window that the patient's FK insurance data changed
-        InsuranceChanged = 13
+        InsuranceChanged = 13,
+        // 056's main window tells the refreshed customer under these names: a new customer (all changed), its invoices, its waiting list.
+        NewCustomer = AllIsChanged,
+        HasInvoice = HasInvoiceHasChanged,
+        HasWaitingList = HasWaitingListChanged
 
     }
 

@@ -612,6 +612,8 @@ namespace OPUS.Main
         Page1 = Yes,
         // 056's archive list: its buttons' entities are seeded (070 OpusDBPredef) as yes-rights, the automatic recall as
         // own/all.
+        // 056's main window ties Tools > Correction > Patient (deleting a patient) to this right.
+        DeleteItem = Delete,
         InstallBySite = Yes,
         InstallByOwn = Own,
         Install = All,

@@ -18,5 +18,7 @@ namespace OPUS.BusinessLogic.EventArg.OpenView
         PriceList = ListOfPriceLists,
         // The name 056's OpenPredefinedPreblock posts for the preblock list.
         PreblockModel = Preblock,
+        // 056's main window opens the preblock list under this name.
+        PreblockList = Preblock,
     }
 }
