@@ -855,5 +855,36 @@ namespace OPUS.Main
 
             return bRetVal;
         }
+
+        private bool OpusGlobal_AddressProtectionLogin(int actorID)
+        {
+            OpusGlobal og = OpusGlobal.Instance();
+
+            //The user will have to verify his/her password for log in address protected patient. Checking his/her permission also.
+            if (og.Permission.HasAccess(Entity.AddressProtectionLog, Permission.LogInAddressProtectedPatient) == false)
+            {
+                og.AuditAddRecord(null, new OpusAuditEventArgs(
+                    ((Employee)og.ActiveEmployee).ActorID,
+                    ((Business)og.ActiveBusiness).ActorID,
+                    actorID, AuditTable.NotSet, 0, 0, AuditType.Insert,
+                    AuditEvent.AttemptWrongAdrProtLvl6Or7Pat, AuditSeverity.Assertion,
+                    "PatientID " + actorID.ToString() + " attempt to open with code 6/7 without access"));
+
+                UserMessage.ShowWarning(Resources.OpusGlobal_MissingPermissionForAddressProtectionLogin);
+
+                return false;
+            }
+
+            // Even with the permission, the user has to confirm the warning and then enter their
+            // own password again. Answering No refuses access.
+            if (UserMessage.ShowWarningQuestion(this, Resources.OpusGlobal_AddressProtectionLogin) == DialogResult.Yes)
+            {
+                return OpusGlobal_CheckActiveUserPassword();
+            }
+            else
+            {
+                return false;
+            }
+        }
     }
 }

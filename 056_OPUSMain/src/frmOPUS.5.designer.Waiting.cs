@@ -22,19 +22,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'eSchedulerView' does not contain a definition for 'SchedulerMainView'
-        private void OpusGlobal_OpenScheduler(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenScheduler(eSchedulerView.SchedulerMainView, false);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenFileManagement' does not exist in the current context
         private System.Windows.Forms.DialogResult OpusGlobal_OpenFileManagement(long ID)
         {

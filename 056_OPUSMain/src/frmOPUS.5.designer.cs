@@ -203,5 +203,17 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void OpusGlobal_OpenScheduler(object sender, EventArgs e)
+        {
+            try
+            {
+                OpenScheduler(eSchedulerView.SchedulerMainView, false);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -215,29 +215,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'AuditEvent' does not contain a definition for 'InsertHealth'
-        private void InsertHealthDeclarationAuditRecord(object sender, HealthDeclarationAuditRecordEventArgs e)
-        {
-            AuditEvent auditEventName;
-            // A new declaration logs InsertHealth, an existing one UpdateHealth. The record id is
-            // HealthId and the severity is Warning.
-            if (e.IsNewDeclaration)
-            {
-                auditEventName = AuditEvent.InsertHealth;
-            }
-            else
-            {
-                auditEventName = AuditEvent.UpdateHealth;
-            }
-
-            _objGlobal.AuditAddRecord(null, new OpusAuditEventArgs(_objGlobal.ActiveEmployee.ActorID,
-                                                                   _objGlobal.ActiveBusiness.ActorID,
-                                                                   _objGlobal.ActiveCustomer.ActorID,
-                                                                   AuditTable.DCHealthDeclaration, e.HealthId, 0,
-                                                                   AuditType.View,
-                                                                   auditEventName, AuditSeverity.Warning, e.AuditText));
-        }
-
         // waits for: 'EprescriptionRegistrationType' does not contain a definition for 'None'
         private void InsertEPrescriptionAuditRecord(object sender, EPrescriptionAuditRecordEventArgs e)
         {
@@ -410,58 +387,6 @@ namespace OPUS.Main
             if (EprescriptionOKToUse(false))
             {
                 EprescriptionNorwayStartPolling();
-            }
-        }
-
-        // waits for: 'OpusCountry' does not contain a definition for 'Italy'
-        /// <summary>
-        /// Norway changes the FM menus only for FM users; for other users their visibility is left
-        /// as it was. Iceland hides all e-prescription menus. Italy shows start and stop patient
-        /// without checking the user. Denmark only shows the parent menu. Other countries are left
-        /// unchanged.
-        /// </summary>
-        private void SetEprecsriptionMenus()
-        {
-            OpusCountry opusCountry = OpusGlobal.Instance().App.Country;
-
-            if (opusCountry == OpusCountry.Norway)
-            {
-                mnuCreateEprescription.Visible = false;
-                mnuViewEPrescriptionHistory.Visible = false;
-                if (_objGlobal.ActiveUser.IsFMUser)
-                {
-                    mnuEreceptNorwayStartPatient.Visible = true;
-                    mnuEreceptNorwayStopPatient.Visible = true;
-                    mnuEreceptNorwayPresInUse.Visible = false;
-                    mnuEreceptNorwayStartInbox.Visible = false;
-                    mnuE_prescription.Visible = true;
-                    _cmdFMNotifications.Visible = true;
-                }
-
-            }
-            else if (opusCountry == OpusCountry.Iceland)
-            {
-                mnuCreateEprescription.Visible = false;
-                mnuViewEPrescriptionHistory.Visible = false;
-                mnuEreceptNorwayStartPatient.Visible = false;
-                mnuEreceptNorwayStopPatient.Visible = false;
-                mnuEreceptNorwayPresInUse.Visible = false;
-                mnuEreceptNorwayStartInbox.Visible = false;
-                mnuE_prescription.Visible = false;
-            }
-            else if (opusCountry == OpusCountry.Italy)
-            {
-                mnuCreateEprescription.Visible = false;
-                mnuViewEPrescriptionHistory.Visible = false;
-                mnuEreceptNorwayStartPatient.Visible = true;
-                mnuEreceptNorwayStopPatient.Visible = true;
-                mnuEreceptNorwayPresInUse.Visible = false;
-                mnuEreceptNorwayStartInbox.Visible = false;
-                mnuE_prescription.Visible = true;
-            } 
-            else if (opusCountry == OpusCountry.Denmark)
-            {
-                mnuE_prescription.Visible = true;
             }
         }
 

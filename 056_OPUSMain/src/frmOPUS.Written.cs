@@ -65,6 +65,8 @@ namespace OPUS.Main
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
             _objGlobal.CheckBusinessPassword = OpusGlobal_CheckBusinessPassword;
             _objGlobal.CheckActiveUserPassword = OpusGlobal_CheckActiveUserPassword;
+            _objGlobal.AddressProtectionLogin = OpusGlobal_AddressProtectionLogin;
+            _objGlobal.DelOpenScheduler = OpusGlobal_OpenScheduler;
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;

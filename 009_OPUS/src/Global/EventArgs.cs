@@ -483,6 +483,12 @@ namespace OPUS.Global
         /// Use this constructor when the audit must name actors other than the currently active
         /// ones, for example before a login has set them.
         /// </summary>
+        /// <summary>The same for the callers that name no session (056's main window): the session ID is not set.</summary>
+        public OpusAuditEventArgs(Int32 employeeID, Int32 businessID, Int32 patientID, AuditTable tableID, Int32 recordID, Int32 codeID, AuditType typeID, AuditEvent eventID, AuditSeverity severityID, String comment)
+            : this(employeeID, businessID, patientID, tableID, recordID, codeID, typeID, eventID, severityID, comment, false)
+        {
+        }
+
         public OpusAuditEventArgs(Int32 employeeID, Int32 businessID, Int32 patientID, AuditTable tableID, Int32 recordID, Int32 codeID, AuditType typeID, AuditEvent eventID, AuditSeverity severityID, String comment, bool setSessionID)
         {
             _employeeID = employeeID;

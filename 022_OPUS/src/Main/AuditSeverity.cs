@@ -25,6 +25,9 @@ namespace OPUS.Main
         // new: 007 Journal's print audits (AuditRegister*Printed) pass no severity.
         Nothing = 0,
         // 056's archive list audits a printed list with this severity: the middle one.
-        ModeratLoggableEvent = Medium
+        ModeratLoggableEvent = Medium,
+        // 056's main window audits a refused attempt on a protected patient with this severity; no value in the first
+        // commit: new.
+        Assertion = 18
     }
 }

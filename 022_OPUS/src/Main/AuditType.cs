@@ -41,6 +41,8 @@ namespace OPUS.Main
         Execute = 33,
         // 056's archive list: its printed list and its exported list.
         PrintEvent = Print,
-        SYSTEM = System
+        SYSTEM = System,
+        // 056's main window audits a row added.
+        Insert = AddRow
     }
 }

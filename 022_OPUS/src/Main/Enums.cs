@@ -198,7 +198,10 @@ namespace OPUS.Main
         // the top bit, which no other country or OpusBuild flag uses.
         NewZealand = int.MinValue,
         // 007's frmHenvList: the Spanish installations (Spanish above).
-        Spain = Spanish
+        Spain = Spanish,
+        // 056's main window shows the e-prescription menus of this country; no value in the first commit: new bit that no
+        // OpusBuild flag uses.
+        Italy = 0x40000
     }
 
     [Serializable]
@@ -614,6 +617,9 @@ namespace OPUS.Main
         // own/all.
         // 056's main window ties Tools > Correction > Patient (deleting a patient) to this right.
         DeleteItem = Delete,
+        // 056's main window asks this right of the address-protection log before a patient with code 6/7 opens: the right
+        // to see protected addresses.
+        LogInAddressProtectedPatient = View_Protected,
         InstallBySite = Yes,
         InstallByOwn = Own,
         Install = All,

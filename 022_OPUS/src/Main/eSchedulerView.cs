@@ -38,6 +38,8 @@ namespace OPUS.Main
         WorkSchedule = WorkingHours,
         // 055's SchedulerUI.ToolBar_ButtonClick: the schema button's time-schema view, named beside SchedulerWorkingHours,
         // is the working-hours view (the schema batches' working periods).
-        SchedulerTimeschema = WorkingHours
+        SchedulerTimeschema = WorkingHours,
+        // 056's main window opens the book in its main view under this name.
+        SchedulerMainView = Scheduler
     }
 }
