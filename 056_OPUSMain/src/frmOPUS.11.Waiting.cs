@@ -71,7 +71,7 @@ namespace OPUS.Main
                 Application.AddMessageFilter(new UserInactiveMessageFilter(inactivityTime * 60 * 1000)); 
         }
 
-        // waits for: 'enumCustomerChangedType' does not contain a definition for 'NewCustomer'
+        // waits for: RefreshActiveCustomerData, which waits itself
         private void OpusGlobal_ActivePatientRefreshed(object sender, System.EventArgs e)
         {
             try

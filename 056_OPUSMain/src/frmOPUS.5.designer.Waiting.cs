@@ -157,7 +157,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClearActiveCustomer' does not exist in the current context
+        // waits for: The name 'ClearCustomerData' does not exist in the current context
         public void DeselectPatient()
         {
             lblPatient.Text = global::OPUS.Main.Properties.Resources.OPUS_lblPatient_Text;
