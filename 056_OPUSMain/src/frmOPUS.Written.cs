@@ -289,6 +289,9 @@ namespace OPUS.Main
             // Patient > Status and Klinikk > Status search: the patient's status and the status search, as ALVENIA's items
             this.mnuStatus.Click += new EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
             this.menuItem3.Click += new EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
+            // Klinikk > Choose another clinic: the business button's menu; Help > Search: the help, as Contents asks for it
+            this.menuItem2.Click += new EventHandler(this.cmdBusiness_Click);
+            this.mnuSearch2.Click += new EventHandler(this.mnuContents_Click);
             this.flowLayoutPanel1.Name = "flowLayoutPanel1";
             this.flowLayoutPanel1.Controls.AddRange(noteButtons);
             this.cmdBusiness.Name = "cmdBusiness";
