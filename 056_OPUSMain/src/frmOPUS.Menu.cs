@@ -842,6 +842,156 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuBackupDatabase</c>
+        /// control.
+        /// </summary>
+        private void BackupDatabase()
+        {
+            try
+            {
+                // clean up
+                this.Refresh();
+
+                // The backup form gets only the connection string from this login dialog, not the
+                // global login info. If the login is cancelled, no backup form opens.
+                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
+                DialogResult result = frmLoginSqlDirect.ShowDialog();
+                //cleanup again
+                this.Refresh();
+                // Only an OK login continues. Any other result leaves the method without opening a
+                // form.
+                if (result == DialogResult.OK)
+                {
+                    //open the backup form
+                    OPUS.UI.DBTool.frmBackup backup = new OPUS.UI.DBTool.frmBackup(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString });
+
+                    this.OpenForm(backup, false, false, true);
+                    //cleanup again
+                    this.Refresh();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuRestoreDatabase</c>
+        /// control.
+        /// </summary>
+        private void RestoreDatabase()
+        {
+            try
+            {
+                // clean up
+                this.Refresh();
+
+                // Restore works on the connection chosen in the login dialog. Cancelling the login
+                // opens nothing.
+                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
+                DialogResult result = frmLoginSqlDirect.ShowDialog();
+                //cleanup again
+                this.Refresh();
+                if (result == DialogResult.OK)
+                {
+                    //open the restore form
+                    OPUS.UI.DBTool.frmRestore restore = new OPUS.UI.DBTool.frmRestore(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString });
+
+                    this.OpenForm(restore, false, false, true);
+                    //cleanup again
+                    this.Refresh();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuDeleteDatabase</c>
+        /// control.
+        /// </summary>
+        private void DeleteDatabase()
+        {
+            try
+            {
+                // clean up
+                this.Refresh();
+
+                // Delete works on the connection chosen in the login dialog. Cancelling the login
+                // opens nothing.
+                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
+                DialogResult result = frmLoginSqlDirect.ShowDialog();
+                //cleanup again
+                this.Refresh();
+                if (result == DialogResult.OK)
+                {
+                    //open the delete form
+                    OPUS.UI.DBTool.frmDelete delete = new OPUS.UI.DBTool.frmDelete(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString });
+
+                    this.OpenForm(delete, false, false, true);
+                    //cleanup again
+                    this.Refresh();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuDetachAttachDatabase</c>
+        /// control.
+        /// </summary>
+        private void DetachAttachDatabase()
+        {
+            try
+            {
+                // clean up
+                this.Refresh();
+
+                // Detach/attach works on the connection chosen in the login dialog. Cancelling the
+                // login opens nothing.
+                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
+                DialogResult result = frmLoginSqlDirect.ShowDialog();
+                //cleanup again
+                this.Refresh();
+                if (result == DialogResult.OK)
+                {
+                    //open the detach/attach form
+                    OPUS.UI.DBTool.frmDetachAttach detachAttach = new OPUS.UI.DBTool.frmDetachAttach(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString });
+
+                    this.OpenForm(detachAttach, false, false, true);
+                    //cleanup again
+                    this.Refresh();
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuDeleteDatabase</c> control.
+        /// </summary>
+        private void mnuDeleteDatabase_Click(object sender, EventArgs e)
+        {
+            this.DeleteDatabase();
+        }
+
+        /// <summary>
+        /// Handles the Click-event for the <c>mnuDetachAttachDatabase</c> control.
+        /// </summary>
+        private void mnuDetachAttachDatabase_Click(object sender, EventArgs e)
+        {
+            this.DetachAttachDatabase();
+        }
     }
     #endregion frmOPUS
 }

@@ -337,18 +337,6 @@ namespace OPUS.Main
 
 
 
-        // waits for: BackupDatabase, which waits itself
-        private void mnuBackupDatabase_Click(System.Object sender, System.EventArgs e)
-        {
-            BackupDatabase();
-        }
-
-        // waits for: RestoreDatabase, which waits itself
-        private void mnuRestoreDatabase_Click(System.Object sender, System.EventArgs e)
-        {
-            RestoreDatabase();
-        }
-
         // waits for: OpenAppointmentBookTexts, which waits itself
         private void mnuAppointmentBookTexts_Click(object sender, EventArgs e)
         {

@@ -896,5 +896,15 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuBackupDatabase_Click(System.Object sender, System.EventArgs e)
+        {
+            BackupDatabase();
+        }
+
+        private void mnuRestoreDatabase_Click(System.Object sender, System.EventArgs e)
+        {
+            RestoreDatabase();
+        }
     }
 }
