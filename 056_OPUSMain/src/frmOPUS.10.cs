@@ -223,6 +223,138 @@ namespace OPUS.Main
                 HandleError(ex);
             }
          }
+
+        private void OpusGlobal_ActiveEmployeeChanged(object sender, EventArgs e)
+        {
+            try
+            {
+                // in certain situations the trigger DataBinding through web serivce is called before the changes has been saved on e.g blmEmployee.SetUsers or blmEmployee.UpdatePreferences (that are called when the event EmployeeSaved is fired)
+                // Catch the cases here when employeeActorID in Opusglobal is not equal to the employeeActorId in ultracboEmployees
+
+                if (cboEmployee.SelectedValue != null)
+                {
+                    // The combo can lag behind the active employee when data binding ran before
+                    // the save; it is refilled and reselected to match.
+                    if ((int)cboEmployee.SelectedValue != _objGlobal.ActiveEmployee.ActorID)
+                    {
+                        int currentActorID = _objGlobal.ActiveEmployee.ActorID;
+                        if (currentActorID != 0)
+                        {
+                            int businessID = _objGlobal.ActiveBusiness.ActorID;
+
+                            FillEmployeeSelector(businessID, false, false);
+                            bool loadingData = _loadingData;
+                            // _loadingData is raised while setting the selection so the combo's
+                            // change handler does not treat it as a user choice, then restored to
+                            // its prior value rather than false.
+                            _loadingData = true;
+                            cboEmployee.SelectedValue = currentActorID;
+                            _loadingData = loadingData;
+                        }
+                        else
+                        {
+                            bool loadingData = _loadingData;
+                            _loadingData = true;
+                            cboEmployee.SelectedIndex = -1;
+                            _loadingData = loadingData;
+                            // Text is cleared after the guarded index change, outside the loading
+                            // flag.
+                            cboEmployee.Text = "";
+                        }
+
+                    }
+
+                    if (_objGlobal.ActiveEmployee.ActorID != 0)
+                    {
+                        RefreshEPrescriptionAfterActiveEmployeeChanged();
+                    }
+                }
+                else
+                {
+                    int currentActorID = _objGlobal.ActiveEmployee.ActorID;
+                    if (currentActorID != 0)
+                    {
+                        int businessID = _objGlobal.ActiveBusiness.ActorID;
+
+                        FillEmployeeSelector(businessID, false, false);
+                        bool loadingData = _loadingData;
+                        _loadingData = true;
+                        cboEmployee.SelectedValue = currentActorID;
+                        _loadingData = loadingData;
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void HandleInternetRegistration(OpusGlobal opusGlobal)
+        {
+            InternetBookingPatientInfoAccessor _internetBookingPatientInfo = new InternetBookingPatientInfoAccessor(opusGlobal.App.Country);
+
+            String patientId = ((MainActor)opusGlobal.ActiveCustomer).DisplayedPersonalNo;
+            Customer customer = opusGlobal.ActiveCustomer;
+            InternetPatientSearchCriteria patientCriteria = new InternetPatientSearchCriteria
+            {
+                BirthDate = ((MainActor)customer).BirthDate,
+                ExtraDigits = ((MainActor)customer).PersonalNo,
+                FirstName = ((MainActor)customer).FirstName,
+                LastName = ((MainActor)customer).LastName,
+                Email = ((Actor)customer).Email,
+                Address1 = ((Actor)customer).Address1,
+                Address2 = ((Actor)customer).Address2,
+                PostalCode = ((Actor)customer).PostalCode,
+                MobilePhoneNumber = ((Actor)customer).PhoneMobile,
+                DisplayedPersonalNumber = ((MainActor)customer).DisplayedPersonalNo
+            };
+
+            InternetPatientRegistration patientRegistration = _internetBookingPatientInfo.GetRegistration(patientCriteria);
+            if (patientRegistration != null)
+            {
+                if (IsInternetRegistrationDifferent(patientRegistration, opusGlobal.ActiveCustomer))
+                {
+                    // With address protection the registration is discarded unseen, so protected
+                    // details are never shown in the dialog or written to the registry card.
+                    if (AddressProtection.HasAddressProtection(opusGlobal.ActiveCustomer.AddressProtection))
+                    {
+                        // Returning here skips the common delete below, so this branch must delete
+                        // on its own.
+                        _internetBookingPatientInfo.DeleteRegistration(patientRegistration.PatientId);
+
+                        return;
+                    }
+
+                    if (ConfirmRegisterCardImport(patientRegistration, opusGlobal.ActiveCustomer, opusGlobal))
+                    {
+                        UpdateRegistryCard(patientRegistration, opusGlobal.ActiveCustomer.ActorID, opusGlobal.ActiveUser.UserID, opusGlobal);
+
+                        opusGlobal.RefreshActiveCustomer(this);
+                    }
+                }
+
+                // The registration is deleted whether the user accepted or declined the import,
+                // and also when it matched, so each online registration is offered only once.
+                _internetBookingPatientInfo.DeleteRegistration(patientRegistration.PatientId);
+            }
+        }
+
+        private void ApplyHomeActorPermissions()
+        {
+            permissionProvider.SetEntity(_cmdPatient, Entity.Patient);
+            permissionProvider.SetPermission(_cmdPatient, Permission.Create);
+            permissionProvider.SetState(_cmdPatient, true);
+
+            permissionProvider.SetEntity(mnuRegCard, Entity.Patient);
+            permissionProvider.SetPermission(mnuRegCard, Permission.Create);
+            permissionProvider.SetState(mnuRegCard, true);
+
+            permissionProvider.SetEntity(mnuPatient, Entity.Patient);
+            permissionProvider.SetPermission(mnuPatient, Permission.DeleteItem);
+            permissionProvider.SetState(mnuPatient, true);
+            permissionProvider.ApplyPermissions();
+        }
     }
 
 }

@@ -30,56 +30,7 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: The name 'ResetBusinessSelector' does not exist in the current context
-        private void OpusGlobal_ActiveBusinessChanged(object sender, System.EventArgs e)
-        {
-            try {
-                // Update application header
-                SetAppHeader();
-
-                ResetBusinessSelector(false);
-
-                this.SetSMSMenus();
-                
-                // Update dynamic permissions
-                this.UpdateDynamicPermissions();
-
-                // Invoice state is only refreshed when a customer is active; ActorID 0 means there
-                // is no active customer.
-                if (_objGlobal.ActiveCustomer.ActorID != 0)
-                {
-                    _objGlobal.ActiveCustomerHandler.RefreshHasInvoice();
-                    this.SetCustomerHasInvoice();
-                }
-
-                // This service call runs on every business change, even when the economy type
-                // makes its result unused.
-                bool UsingOfSIEXML = this.ClassicServiceObject.GetUsingOfSIEXML();
-                // The economy button text only changes for the SIE5-only economy type. For any
-                // other type, the caption it already had is kept.
-                if (_objGlobal.App.EconomyType == EconomyType.SIE5_UsingSIE5Only)
-                    if (UsingOfSIEXML)
-                    {
-                        this._cmdEconomy.Text = Properties.Resources.OPUS_cmdOpusEconomy_Text;
-                        this.toolTip.SetToolTip(this._cmdEconomy, Properties.Resources.OPUS_cmdOpusEconomy_Text);
-                    }
-                    else
-                    {
-                        this._cmdEconomy.Text = Properties.Resources.OPUS_cmdEconomy_Text;
-                        this.toolTip.SetToolTip(this._cmdEconomy, Properties.Resources.OPUS_cmdEconomy_Text);
-                    }
-
-                // The payment terminal menu follows the license of the newly active business, so
-                // switching business can hide it.
-                this.mnuPaymentTerminal.Visible = OpusGlobal.Instance().ActiveBusinessHandler.PayTerminalLicense;
-
-            }
-            catch (Exception err) {
-                this.HandleError(err);
-            }
-        }
-
-        // waits for: The name 'RefreshActiveUserData' does not exist in the current context
+        // waits for: 'frmOPUS' does not contain a definition for 'RefreshCustomerMenu' and no accessible extension method 'RefreshCustomerMenu' accepting a first argument of type 'frmOPUS' could be found
         private void OpusGlobal_ActiveUserChanged(object sender, System.EventArgs e)
         {            
             try {
@@ -120,33 +71,7 @@ namespace OPUS.Main
                 Application.AddMessageFilter(new UserInactiveMessageFilter(inactivityTime * 60 * 1000)); 
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'FillBusinessSelector' and no accessible extension method 'FillBusinessSelector' accepting a first argument of type 'frmOPUS' could be found
-        private void OpusGlobal_BusinessesRefreshed(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.FillBusinessSelector();
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'RefillEmployeeSelector' and no accessible extension method 'RefillEmployeeSelector' accepting a first argument of type 'frmOPUS' could be found
-        private void OpusGlobal_EmployeesRefreshed(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.RefillEmployeeSelector();
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
-        // waits for: 'enumCustomerChangedType' does not contain a definition for 'NewCustomer'
+        // waits for: RefreshActiveCustomerData, which waits itself
         private void OpusGlobal_ActivePatientRefreshed(object sender, System.EventArgs e)
         {
             try
@@ -194,57 +119,6 @@ namespace OPUS.Main
         private void RefreshActiveEmployeeData()
         {            
             ToggleEconomyButton();
-        }
-
-        // waits for: 'OpusPWType' does not contain a definition for 'ActiveEmployee'
-        private bool OpusGlobal_CheckActiveUserPassword()
-        {
-            bool bRetVal = false;
-            try
-            {
-                UIMain ui = new UIMain();
-
-                bRetVal = ui.CheckPassword(OpusPWType.ActiveEmployee);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-                bRetVal = false;
-            }
-
-            return bRetVal;
-        }
-
-        // waits for: 'Permission' does not contain a definition for 'LogInAddressProtectedPatient'
-        private bool OpusGlobal_AddressProtectionLogin(int actorID)
-        {
-            OpusGlobal og = OpusGlobal.Instance();
-
-            //The user will have to verify his/her password for log in address protected patient. Checking his/her permission also.
-            if (og.Permission.HasAccess(Entity.AddressProtectionLog, Permission.LogInAddressProtectedPatient) == false)
-            {
-                og.AuditAddRecord(null, new OpusAuditEventArgs(
-                    ((Employee)og.ActiveEmployee).ActorID,
-                    ((Business)og.ActiveBusiness).ActorID,
-                    actorID, AuditTable.NotSet, 0, 0, AuditType.Insert,
-                    AuditEvent.AttemptWrongAdrProtLvl6Or7Pat, AuditSeverity.Assertion,
-                    "PatientID " + actorID.ToString() + " attempt to open with code 6/7 without access"));
-
-                UserMessage.ShowWarning(Resources.OpusGlobal_MissingPermissionForAddressProtectionLogin);
-
-                return false;
-            }
-
-            // Even with the permission, the user has to confirm the warning and then enter their
-            // own password again. Answering No refuses access.
-            if (UserMessage.ShowWarningQuestion(this, Resources.OpusGlobal_AddressProtectionLogin) == DialogResult.Yes)
-            {
-                return OpusGlobal_CheckActiveUserPassword();
-            }
-            else
-            {
-                return false;
-            }
         }
 
         // waits for: 'frmOPUS' does not contain a definition for 'OpenNatRegSearch' and no accessible extension method 'OpenNatRegSearch' accepting a first argument of type 'frmOPUS' could be found
@@ -341,7 +215,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'RefreshActiveEmployeeData' does not exist in the current context
+        // waits for: RefreshActiveEmployeeData, which waits itself
         private void OpusGlobal_ActiveEmployeeRefreshed(object sender, System.EventArgs e)
         {
             // The flag is set before the refresh, so it stays true even when refreshing the
@@ -357,7 +231,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'OpenWaitingList' does not exist in the current context
+        // waits for: OpenWaitingList, which waits itself
         private void OpusGlobal_OpenWaitingListPatient(object sender, OpusFormEventArgs e)
         {
             try
@@ -370,7 +244,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenTVR2008List' and no accessible extension method 'OpenTVR2008List' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenTVR2008List, which waits itself
         private void OpusGlobal_OpenSeTVR2008List(object sender, OpenTVR008ListEventArgs e)
         {
             try
@@ -383,7 +257,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeTVR2008ToothPosition' and no accessible extension method 'OpenSeTVR2008ToothPosition' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenSeTVR2008ToothPosition, which waits itself
         private System.Data.DataTable OpusGlobal_OpenSeTVR2008ToothPosition(object sender, OpusSeTVR2008ToothPositionEventArgs e)
         {
             try
@@ -398,7 +272,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeDentalCareContract' and no accessible extension method 'OpenSeDentalCareContract' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenSeDentalCareContract, which waits itself
         private OpusDialogResult OpusGlobal_OpenSeDentalCareContract(object sender)
         {
             try
@@ -413,7 +287,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'ValidateRequest' and no accessible extension method 'ValidateRequest' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: ValidateRequest, which waits itself
         private object OpusGlobal_ValidateRequest(object sender, OpusTVR2008ValidateRequestEventArgs e)
         {
             try
@@ -427,7 +301,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'CheckOpenWindow' and no accessible extension method 'CheckOpenWindow' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: CheckOpenWindow, which waits itself
         /// <summary>
         /// Check if window exists and wants to prevent opening of windows 
         /// ex: Conv. in conditions, Encounter in declaration.
@@ -447,13 +321,13 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'SetCustomerStatus' does not exist in the current context
+        // waits for: SetCustomerStatus, which waits itself
         private void OpusGlobal_CustomerHasWaitingList(object sender, EventArgs e)
         {
             SetCustomerStatus();
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'CheckNecessaryFKParameters' and no accessible extension method 'CheckNecessaryFKParameters' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: CheckNecessaryFKParameters, which waits itself
         private void OpusGlobal_CheckNecessaryFKParameters(object sender, System.EventArgs e)
         {
             try
@@ -466,7 +340,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenSeTVR2008Conditions' and no accessible extension method 'OpenSeTVR2008Conditions' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenSeTVR2008Conditions, which waits itself
         private void OpusGlobal_OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
         {
             try
@@ -479,7 +353,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenCertificateList' and no accessible extension method 'OpenCertificateList' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenCertificateList, which waits itself
         private void OpusGlobal_OpenCertificateList(object sender, EventArgs e)
         {
             try
@@ -492,7 +366,7 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenCertificate' and no accessible extension method 'OpenCertificate' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
+        // waits for: OpenCertificate, which waits itself
         private void OpusGlobal_OpenCertificate(object sender, EventArgs e)
         {
             try

@@ -765,5 +765,126 @@ namespace OPUS.Main
                 this.HandleError(err);
             }
         }
+
+        private void OpusGlobal_ActiveBusinessChanged(object sender, System.EventArgs e)
+        {
+            try {
+                // Update application header
+                SetAppHeader();
+
+                ResetBusinessSelector(false);
+
+                this.SetSMSMenus();
+                
+                // Update dynamic permissions
+                this.UpdateDynamicPermissions();
+
+                // Invoice state is only refreshed when a customer is active; ActorID 0 means there
+                // is no active customer.
+                if (_objGlobal.ActiveCustomer.ActorID != 0)
+                {
+                    _objGlobal.ActiveCustomerHandler.RefreshHasInvoice();
+                    this.SetCustomerHasInvoice();
+                }
+
+                // This service call runs on every business change, even when the economy type
+                // makes its result unused.
+                bool UsingOfSIEXML = this.ClassicServiceObject.GetUsingOfSIEXML();
+                // The economy button text only changes for the SIE5-only economy type. For any
+                // other type, the caption it already had is kept.
+                if (_objGlobal.App.EconomyType == EconomyType.SIE5_UsingSIE5Only)
+                    if (UsingOfSIEXML)
+                    {
+                        this._cmdEconomy.Text = Properties.Resources.OPUS_cmdOpusEconomy_Text;
+                        this.toolTip.SetToolTip(this._cmdEconomy, Properties.Resources.OPUS_cmdOpusEconomy_Text);
+                    }
+                    else
+                    {
+                        this._cmdEconomy.Text = Properties.Resources.OPUS_cmdEconomy_Text;
+                        this.toolTip.SetToolTip(this._cmdEconomy, Properties.Resources.OPUS_cmdEconomy_Text);
+                    }
+
+                // The payment terminal menu follows the license of the newly active business, so
+                // switching business can hide it.
+                this.mnuPaymentTerminal.Visible = OpusGlobal.Instance().ActiveBusinessHandler.PayTerminalLicense;
+
+            }
+            catch (Exception err) {
+                this.HandleError(err);
+            }
+        }
+
+        private void OpusGlobal_BusinessesRefreshed(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.FillBusinessSelector();
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
+
+        private void OpusGlobal_EmployeesRefreshed(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.RefillEmployeeSelector();
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
+
+        private bool OpusGlobal_CheckActiveUserPassword()
+        {
+            bool bRetVal = false;
+            try
+            {
+                UIMain ui = new UIMain();
+
+                bRetVal = ui.CheckPassword(OpusPWType.ActiveEmployee);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+                bRetVal = false;
+            }
+
+            return bRetVal;
+        }
+
+        private bool OpusGlobal_AddressProtectionLogin(int actorID)
+        {
+            OpusGlobal og = OpusGlobal.Instance();
+
+            //The user will have to verify his/her password for log in address protected patient. Checking his/her permission also.
+            if (og.Permission.HasAccess(Entity.AddressProtectionLog, Permission.LogInAddressProtectedPatient) == false)
+            {
+                og.AuditAddRecord(null, new OpusAuditEventArgs(
+                    ((Employee)og.ActiveEmployee).ActorID,
+                    ((Business)og.ActiveBusiness).ActorID,
+                    actorID, AuditTable.NotSet, 0, 0, AuditType.Insert,
+                    AuditEvent.AttemptWrongAdrProtLvl6Or7Pat, AuditSeverity.Assertion,
+                    "PatientID " + actorID.ToString() + " attempt to open with code 6/7 without access"));
+
+                UserMessage.ShowWarning(Resources.OpusGlobal_MissingPermissionForAddressProtectionLogin);
+
+                return false;
+            }
+
+            // Even with the permission, the user has to confirm the warning and then enter their
+            // own password again. Answering No refuses access.
+            if (UserMessage.ShowWarningQuestion(this, Resources.OpusGlobal_AddressProtectionLogin) == DialogResult.Yes)
+            {
+                return OpusGlobal_CheckActiveUserPassword();
+            }
+            else
+            {
+                return false;
+            }
+        }
     }
 }

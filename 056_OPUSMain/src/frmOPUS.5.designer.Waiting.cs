@@ -22,19 +22,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'eSchedulerView' does not contain a definition for 'SchedulerMainView'
-        private void OpusGlobal_OpenScheduler(object sender, EventArgs e)
-        {
-            try
-            {
-                OpenScheduler(eSchedulerView.SchedulerMainView, false);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The name 'OpenFileManagement' does not exist in the current context
         private System.Windows.Forms.DialogResult OpusGlobal_OpenFileManagement(long ID)
         {
@@ -112,7 +99,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'Logout' does not exist in the current context
+        // waits for: 'Permission' does not contain a definition for 'Unlock'
         private bool OpusGlobal_UnLockPatient(int patientId)
         {
             try
@@ -170,7 +157,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: The name 'ClearActiveCustomer' does not exist in the current context
+        // waits for: The name 'ClearCustomerData' does not exist in the current context
         public void DeselectPatient()
         {
             lblPatient.Text = global::OPUS.Main.Properties.Resources.OPUS_lblPatient_Text;
@@ -714,7 +701,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'OpenRecallUpdate' does not exist in the current context
+        // waits for: OpenRecallUpdate, which waits itself
         private string OpusGlobal_OpenRecallUpdate(object sender, OPUS.Global.OpusRecallEventArgs e)
         {
             try

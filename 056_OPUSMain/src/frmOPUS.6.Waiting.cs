@@ -215,29 +215,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'AuditEvent' does not contain a definition for 'InsertHealth'
-        private void InsertHealthDeclarationAuditRecord(object sender, HealthDeclarationAuditRecordEventArgs e)
-        {
-            AuditEvent auditEventName;
-            // A new declaration logs InsertHealth, an existing one UpdateHealth. The record id is
-            // HealthId and the severity is Warning.
-            if (e.IsNewDeclaration)
-            {
-                auditEventName = AuditEvent.InsertHealth;
-            }
-            else
-            {
-                auditEventName = AuditEvent.UpdateHealth;
-            }
-
-            _objGlobal.AuditAddRecord(null, new OpusAuditEventArgs(_objGlobal.ActiveEmployee.ActorID,
-                                                                   _objGlobal.ActiveBusiness.ActorID,
-                                                                   _objGlobal.ActiveCustomer.ActorID,
-                                                                   AuditTable.DCHealthDeclaration, e.HealthId, 0,
-                                                                   AuditType.View,
-                                                                   auditEventName, AuditSeverity.Warning, e.AuditText));
-        }
-
         // waits for: 'EprescriptionRegistrationType' does not contain a definition for 'None'
         private void InsertEPrescriptionAuditRecord(object sender, EPrescriptionAuditRecordEventArgs e)
         {
@@ -331,29 +308,6 @@ namespace OPUS.Main
                                                                    auditEventName, AuditSeverity.Info, comment));
         }
 
-        // waits for: The name 'OpenDentalRecord' does not exist in the current context
-        /// <summary>
-        /// Moves the work to the form's thread. Exceptions from OpenDentalRecord are shown in a
-        /// message box instead of reaching the poller.
-        /// </summary>
-        private void UpdateJournal()
-        {
-            if (InvokeRequired)
-            {
-                Invoke((MethodInvoker)delegate { UpdateJournal(); });
-                return;
-            }
-
-            try
-            {
-                OpenDentalRecord();
-            }
-            catch (Exception err)
-            {
-                MessageBox.Show(err.ToString());
-            }
-        }
-
         // waits for: 'EprescriptionErrorCode' does not contain a definition for 'UnableToCommunicateWithMessageService'
         private void HandleEPrescriptionResponse(Response response, string fmUserName)
         {
@@ -436,58 +390,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'OpusCountry' does not contain a definition for 'Italy'
-        /// <summary>
-        /// Norway changes the FM menus only for FM users; for other users their visibility is left
-        /// as it was. Iceland hides all e-prescription menus. Italy shows start and stop patient
-        /// without checking the user. Denmark only shows the parent menu. Other countries are left
-        /// unchanged.
-        /// </summary>
-        private void SetEprecsriptionMenus()
-        {
-            OpusCountry opusCountry = OpusGlobal.Instance().App.Country;
-
-            if (opusCountry == OpusCountry.Norway)
-            {
-                mnuCreateEprescription.Visible = false;
-                mnuViewEPrescriptionHistory.Visible = false;
-                if (_objGlobal.ActiveUser.IsFMUser)
-                {
-                    mnuEreceptNorwayStartPatient.Visible = true;
-                    mnuEreceptNorwayStopPatient.Visible = true;
-                    mnuEreceptNorwayPresInUse.Visible = false;
-                    mnuEreceptNorwayStartInbox.Visible = false;
-                    mnuE_prescription.Visible = true;
-                    _cmdFMNotifications.Visible = true;
-                }
-
-            }
-            else if (opusCountry == OpusCountry.Iceland)
-            {
-                mnuCreateEprescription.Visible = false;
-                mnuViewEPrescriptionHistory.Visible = false;
-                mnuEreceptNorwayStartPatient.Visible = false;
-                mnuEreceptNorwayStopPatient.Visible = false;
-                mnuEreceptNorwayPresInUse.Visible = false;
-                mnuEreceptNorwayStartInbox.Visible = false;
-                mnuE_prescription.Visible = false;
-            }
-            else if (opusCountry == OpusCountry.Italy)
-            {
-                mnuCreateEprescription.Visible = false;
-                mnuViewEPrescriptionHistory.Visible = false;
-                mnuEreceptNorwayStartPatient.Visible = true;
-                mnuEreceptNorwayStopPatient.Visible = true;
-                mnuEreceptNorwayPresInUse.Visible = false;
-                mnuEreceptNorwayStartInbox.Visible = false;
-                mnuE_prescription.Visible = true;
-            } 
-            else if (opusCountry == OpusCountry.Denmark)
-            {
-                mnuE_prescription.Visible = true;
-            }
-        }
-
         // waits for: 'EprescriptionErrorCode' does not contain a definition for 'Success'
         /// <summary>
         /// Opens the FM inbox. It follows the same role and validation steps as the patient start,
@@ -550,14 +452,6 @@ namespace OPUS.Main
                     HandleError(err);
                 }
             }
-        }
-
-        // waits for: 'ModelListType' does not contain a definition for 'PreblockList'
-        private void mnuPrescriptionLists_Click(object sender, EventArgs e)
-        {
-            //Open Module Admin - tab BOOKING
-            Msg.Instance().PostMessage(this, new OpenBookingModelAndPreblockListEventArgs(ModelListType.PreblockList), MessageQueues.Default);
-            RefreshAllForms();
         }
 
         // waits for: The name 'OpenChildAllowanceReport' does not exist in the current context
@@ -685,20 +579,7 @@ namespace OPUS.Main
 
 
 
-        // waits for: The name 'UpdateJournal' does not exist in the current context
-        /// <summary>
-        /// The dental record is refreshed only when a Journal form is open.
-        /// </summary>
-        private void pollerController_RecordsAdded(object sender, EventArgs e)
-        {
-            Form frmJournal = GetOpenedForm(typeof(Journal));
-            if (frmJournal != null)
-            {
-                UpdateJournal();
-            }
-        }
-
-        // waits for: The name 'EreceptNorwayStartInbox' does not exist in the current context
+        // waits for: EreceptNorwayStartInbox, which waits itself
         private void mnuEreceptNorwayStartInbox_Click(object sender, EventArgs e)
         {
             EreceptNorwayStartInbox();

@@ -24,144 +24,6 @@ namespace OPUS.Main
     public sealed partial class frmOPUS : frmBase
     {
 
-        // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuBackupDatabase</c>
-        /// control.
-        /// </summary>
-        private void BackupDatabase()
-        {
-            try
-            {
-                // clean up
-                this.Refresh();
-
-                // The backup form gets only the connection string from this login dialog, not the
-                // global login info. If the login is cancelled, no backup form opens.
-                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
-                DialogResult result = frmLoginSqlDirect.ShowDialog();
-                //cleanup again
-                this.Refresh();
-                // Only an OK login continues. Any other result leaves the method without opening a
-                // form.
-                if (result == DialogResult.OK)
-                {
-                    //open the backup form
-                    OPUS.UI.DBTool.frmBackup backup = new OPUS.UI.DBTool.frmBackup(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString });
-
-                    this.OpenForm(backup, false, false, true);
-                    //cleanup again
-                    this.Refresh();
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuRestoreDatabase</c>
-        /// control.
-        /// </summary>
-        private void RestoreDatabase()
-        {
-            try
-            {
-                // clean up
-                this.Refresh();
-
-                // Restore works on the connection chosen in the login dialog. Cancelling the login
-                // opens nothing.
-                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
-                DialogResult result = frmLoginSqlDirect.ShowDialog();
-                //cleanup again
-                this.Refresh();
-                if (result == DialogResult.OK)
-                {
-                    //open the restore form
-                    OPUS.UI.DBTool.frmRestore restore = new OPUS.UI.DBTool.frmRestore(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString });
-
-                    this.OpenForm(restore, false, false, true);
-                    //cleanup again
-                    this.Refresh();
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuDeleteDatabase</c>
-        /// control.
-        /// </summary>
-        private void DeleteDatabase()
-        {
-            try
-            {
-                // clean up
-                this.Refresh();
-
-                // Delete works on the connection chosen in the login dialog. Cancelling the login
-                // opens nothing.
-                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
-                DialogResult result = frmLoginSqlDirect.ShowDialog();
-                //cleanup again
-                this.Refresh();
-                if (result == DialogResult.OK)
-                {
-                    //open the delete form
-                    OPUS.UI.DBTool.frmDelete delete = new OPUS.UI.DBTool.frmDelete(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString });
-
-                    this.OpenForm(delete, false, false, true);
-                    //cleanup again
-                    this.Refresh();
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The type or namespace name 'DBTool' does not exist in the namespace 'OPUS.UI'
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuDetachAttachDatabase</c>
-        /// control.
-        /// </summary>
-        private void DetachAttachDatabase()
-        {
-            try
-            {
-                // clean up
-                this.Refresh();
-
-                // Detach/attach works on the connection chosen in the login dialog. Cancelling the
-                // login opens nothing.
-                frmLoginSqlDirect frmLoginSqlDirect = new frmLoginSqlDirect(_objGlobal.LoginInfo);
-                DialogResult result = frmLoginSqlDirect.ShowDialog();
-                //cleanup again
-                this.Refresh();
-                if (result == DialogResult.OK)
-                {
-                    //open the detach/attach form
-                    OPUS.UI.DBTool.frmDetachAttach detachAttach = new OPUS.UI.DBTool.frmDetachAttach(new LoginInfo() { ConnectionString = frmLoginSqlDirect.LastConnectionString });
-
-                    this.OpenForm(detachAttach, false, false, true);
-                    //cleanup again
-                    this.Refresh();
-                }
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: The type or namespace name 'frmImport' could not be found
         /// <summary>
         /// Handles the Click-event for the <c>mnuToolsImportPatPopulationRegister</c> control.
@@ -194,22 +56,6 @@ namespace OPUS.Main
                 frmImport impForm = new frmImport();
                 if (impForm != null)
                     this.OpenForm(impForm, false, false, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
-        // waits for: The name 'OpenExportForm' does not exist in the current context
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuToolsExportPatOpus</c> control.
-        /// </summary>
-        private void OpenToolsExportPatOpus()
-        {
-            try
-            {
-                OpenExportForm();
             }
             catch (Exception ex)
             {
@@ -403,7 +249,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmTVR2008List' is a variable but is used like a type
+        // waits for: 'UISeTVR2008' does not contain a definition for 'GetTVRListForm' and no accessible extension method 'GetTVRListForm' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Claims - ListView.
         /// </summary>
@@ -638,25 +484,7 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'DeleteDatabase' and no accessible extension method 'DeleteDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuDeleteDatabase</c> control.
-        /// </summary>
-        private void mnuDeleteDatabase_Click(object sender, EventArgs e)
-        {
-            this.DeleteDatabase();
-        }
-
-        // waits for: 'frmOPUS' does not contain a definition for 'DetachAttachDatabase' and no accessible extension method 'DetachAttachDatabase' accepting a first argument of type 'frmOPUS' could be found (are you missing a using directive or an assembly reference?)
-        /// <summary>
-        /// Handles the Click-event for the <c>mnuDetachAttachDatabase</c> control.
-        /// </summary>
-        private void mnuDetachAttachDatabase_Click(object sender, EventArgs e)
-        {
-            this.DetachAttachDatabase();
-        }
-
-        // waits for: The name 'OpenMunicipalityTypeSupport' does not exist in the current context
+        // waits for: OpenMunicipalityTypeSupport, which waits itself
         private void mnuMunicipalityTypeSupport_Click(object sender, EventArgs e)
         {
             OpenMunicipalityTypeSupport();

@@ -64,6 +64,9 @@ namespace OPUS.Main
             _objGlobal.ActiveEmployeeNotLinkedToBusiness += OpusGlobal_ActiveEmployeeNotLinkedToBusiness;
             _objGlobal.CheckEmployeePassword = OpusGlobal_CheckEmployeePassword;
             _objGlobal.CheckBusinessPassword = OpusGlobal_CheckBusinessPassword;
+            _objGlobal.CheckActiveUserPassword = OpusGlobal_CheckActiveUserPassword;
+            _objGlobal.AddressProtectionLogin = OpusGlobal_AddressProtectionLogin;
+            _objGlobal.DelOpenScheduler = OpusGlobal_OpenScheduler;
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
@@ -71,8 +74,13 @@ namespace OPUS.Main
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;
             _objGlobal.ActiveUserRefreshed += OpusGlobal_ActiveUserRefreshed;
             _objGlobal.ActiveBusinessRefreshed += OpusGlobal_ActiveBusinessRefreshed;
+            _objGlobal.ActiveBusinessChanged += OpusGlobal_ActiveBusinessChanged;
+            _objGlobal.ActiveEmployeeChanged += OpusGlobal_ActiveEmployeeChanged;
+            _objGlobal.BusinessesRefreshed += OpusGlobal_BusinessesRefreshed;
+            _objGlobal.EmployeesRefreshed += OpusGlobal_EmployeesRefreshed;
 
             WireToolBar();
+            WireSelectors();
             SetPermissions();
             Translate();
         }
@@ -281,6 +289,9 @@ namespace OPUS.Main
             // Patient > Status and Klinikk > Status search: the patient's status and the status search, as ALVENIA's items
             this.mnuStatus.Click += new EventHandler(this.mnuAlveniaPatientStatusToolStripMenuItem_Click);
             this.menuItem3.Click += new EventHandler(this.mnuAlveniaStatusSearchToolStripMenuItem_Click);
+            // Klinikk > Choose another clinic: the business button's menu; Help > Search: the help, as Contents asks for it
+            this.menuItem2.Click += new EventHandler(this.cmdBusiness_Click);
+            this.mnuSearch2.Click += new EventHandler(this.mnuContents_Click);
             this.flowLayoutPanel1.Name = "flowLayoutPanel1";
             this.flowLayoutPanel1.Controls.AddRange(noteButtons);
             this.cmdBusiness.Name = "cmdBusiness";

@@ -48,6 +48,8 @@ namespace OPUS.Main
         // 007's frmTannlanradex reads its risk codes from CodeX in this economy (with MajorApplicationType.BookingSoftware); new.
         CapitationWithManualFee = 34,
         // 007's frmJrLinje (s8) shows the deflection report button in this economy (the external Solvono one); new.
-        ExtSolvono = 35
+        ExtSolvono = 35,
+        // 056's main window names its economy button after the SIE export in this type; no value in the first commit: new, the next unused number.
+        SIE5_UsingSIE5Only = 36
     }
 }

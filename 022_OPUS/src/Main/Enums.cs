@@ -208,7 +208,10 @@ namespace OPUS.Main
         Spain = Spanish,
         // 055's SchedulerUI.ActorChanged ignores the message central's patient changes in Qatar; no value in the first
         // commit: a new bit, free among the countries.
-        Qatar = 0x80000
+        Qatar = 0x80000,
+        // 056's main window shows the e-prescription menus of this country; no value in the first commit: new bit that no
+        // OpusBuild flag uses.
+        Italy = 0x40000
     }
 
     [Serializable]
@@ -641,6 +644,11 @@ namespace OPUS.Main
         Page1 = Yes,
         // 056's archive list: its buttons' entities are seeded (070 OpusDBPredef) as yes-rights, the automatic recall as
         // own/all.
+        // 056's main window ties Tools > Correction > Patient (deleting a patient) to this right.
+        DeleteItem = Delete,
+        // 056's main window asks this right of the address-protection log before a patient with code 6/7 opens: the right
+        // to see protected addresses.
+        LogInAddressProtectedPatient = View_Protected,
         InstallBySite = Yes,
         InstallByOwn = Own,
         Install = All,

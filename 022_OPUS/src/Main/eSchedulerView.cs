@@ -42,6 +42,8 @@ namespace OPUS.Main
         // 055's SchedulerUI.cmdRepeatWeek leaves another version's resource view for its column view while it copies
         // the week; neither stands in this version (no form sets them): new.
         Resource = 8,
-        Column = 9
+        Column = 9,
+        // 056's main window opens the book in its main view under this name.
+        SchedulerMainView = Scheduler
     }
 }
