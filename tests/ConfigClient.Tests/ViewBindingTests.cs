@@ -28,6 +28,7 @@ namespace ConfigClient.Tests
             { "NavigationView", typeof(NavigationViewModel) },
             { "ManageServiceView", typeof(ManageServiceViewModel) },
             { "ServiceNavigation", typeof(ServiceNavigationViewModel) },
+            { "ClinicianConsentsWindow", typeof(ClinicianConsentViewModel) },
         };
 
         [Fact]

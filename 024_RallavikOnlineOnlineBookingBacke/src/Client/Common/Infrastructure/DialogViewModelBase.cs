@@ -4,19 +4,20 @@ using System.Windows.Input;
 namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
 {
     /// <summary>
-    /// Checks a dialog's input; the messages say what is wrong when it returns false.
-    /// </summary>
-    public delegate bool EvaluateInputDataHandler(out List<string> listMsgs);
-
-    /// <summary>
-    /// Open/close state of a modal dialog (written from ChangeAccountInfoViewModel's calls): OK checks the input
-    /// through EvaluateInputData and, when it passes, closes with a true result.
+    /// Open/close state of a modal dialog (written from ChangeAccountInfoViewModel's and ClinicianConsentViewModel's
+    /// calls): OK checks the input through EvaluateInputData and, when it passes, closes with a true result; Cancel
+    /// closes with a false one.
     /// </summary>
     public class DialogViewModelBase : ObservableObject
     {
         private bool? _windowCloseResult;
 
-        public EvaluateInputDataHandler EvaluateInputData { get; set; }
+        /// <summary>
+        /// Checks a dialog's input; the messages say what is wrong when it returns false.
+        /// </summary>
+        public delegate bool EvaluateInput(out List<string> listMsgs);
+
+        public EvaluateInput EvaluateInputData { get; set; }
 
         public List<string> InputDataMessages { get; private set; } = new List<string>();
 
@@ -37,5 +38,7 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Common.Infrastructure
             }
             InputDataMessages = messages ?? new List<string>();
         }
+
+        public ICommand CancelCommand => new RelayCommand(() => WindowCloseResult = false);
     }
 }
