@@ -163,6 +163,13 @@ namespace Rallavik.Online.Infrastructure.Extensions {
         /// </summary>
         public static string ToCommaDelimitedString<T>(this IEnumerable<T> source, bool includeSpaceAroundComma = true) =>
             string.Join(includeSpaceAroundComma ? " , " : ",", source);
+
+        /// <summary>
+        /// As above; with enquote each item stands in double quotes ("\"a\" , \"b\""). Written from 054's
+        /// ConnectionAudit, which lists database ids and relay addresses this way.
+        /// </summary>
+        public static string ToCommaDelimitedString<T>(this IEnumerable<T> source, bool enquote, bool includeSpaceAroundComma = true) =>
+            string.Join(includeSpaceAroundComma ? " , " : ",", enquote ? source.Select(item => "\"" + item + "\"") : source.Select(item => (object)item));
         
         /// <summary>
         /// The hash depends on order, so 1,2 and 2,1 usually differ. A null list gives 0. An empty

@@ -4,7 +4,7 @@ using Rallavik.Online.Infrastructure;
 using Rallavik.Online.Infrastructure.Extensions;
 using Rallavik.Online.Infrastructure.ServiceBus.Enums;
 using Rallavik.Online.OnlineBooking.Enums;
-using Rallavik.Online.OnlineBooking.Model.Settings;
+using ChannelType = Rallavik.Online.Infrastructure.ServiceBus.Enums.ChannelType;
 
 namespace Rallavik.Online.OnlineBooking.Model.Audit
 {

@@ -1,0 +1,10 @@
+namespace Rallavik.Online.OnlineBooking.Model.PayEx
+{
+    /// <summary>
+    /// A payment provider's call back about a payment (written from PayExCheckoutCallback, its one implementer;
+    /// the callback contract takes it with the database and invoice it concerns).
+    /// </summary>
+    public interface ICallback
+    {
+    }
+}
