@@ -47,6 +47,13 @@ namespace Microsoft.ServiceBus
             var path = (servicePath ?? string.Empty).TrimStart('/');
             return new Uri(BaseAddress + Uri.EscapeDataString(serviceNamespace ?? string.Empty) + "/" + path);
         }
+
+        /// <summary>The local address standing in for the namespace's access control service
+        /// ("https://namespace-sb.accesscontrol.windows.net/").</summary>
+        public static Uri CreateAccessControlUri(string serviceNamespace)
+        {
+            return new Uri(BaseAddress + Uri.EscapeDataString((serviceNamespace ?? string.Empty) + "-sb") + "/accesscontrol/");
+        }
     }
 
     public abstract class TokenProvider
@@ -74,6 +81,9 @@ namespace Microsoft.ServiceBus
         }
 
         public TcpRelayConnectionMode ConnectionMode { get; set; }
+
+        /// <summary>Reliable sessions of the relay binding; the plain HTTP binding has none, so Enabled is only kept.</summary>
+        public OptionalReliableSession ReliableSession { get; } = new OptionalReliableSession();
     }
 
     /// <summary>The relay's WS-HTTP binding; here a plain HTTP binding on the local address.</summary>
@@ -83,6 +93,9 @@ namespace Microsoft.ServiceBus
             : base(BasicHttpSecurityMode.None)
         {
         }
+
+        /// <summary>Reliable sessions of the relay binding; the plain HTTP binding has none, so Enabled is only kept.</summary>
+        public OptionalReliableSession ReliableSession { get; } = new OptionalReliableSession();
     }
 
     /// <summary>Base of the relay's endpoint behaviours: adds nothing to the channel stack.</summary>

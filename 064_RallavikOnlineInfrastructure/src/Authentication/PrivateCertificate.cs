@@ -38,5 +38,8 @@ namespace Rallavik.Online.Infrastructure
         }
 
         public DateTime ExpirationDate => NotAfter;
+
+        /// <summary>The certificate itself, under the name 081's SAML token helper reads it by.</summary>
+        public X509Certificate RawCertificate => this;
     }
 }

@@ -13,7 +13,12 @@ namespace Rallavik.Online.Infrastructure.ServiceBus.Enums
         /// <summary>
         /// The secondary name
         /// </summary>
-        Secondary
+        Secondary,
+
+        /// <summary>
+        /// The secondary relay under the name 081's relay classes use.
+        /// </summary>
+        Fallback = Secondary
     }
 
     /// <summary>
