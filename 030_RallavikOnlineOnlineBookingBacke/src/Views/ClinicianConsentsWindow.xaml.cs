@@ -14,6 +14,9 @@ namespace Rallavik.Online.OnlineBooking.Backend.Client.Module.Views
         {
             DataContext = clinicianConsentsViewModel;
             InitializeComponent();
+            // OK and Cancel set the dialog's close result (after the opener's InitDialogInputData, as ChangeAccountInfoModal's
+            // opener does); that closes the window with it.
+            clinicianConsentsViewModel.OpenCloseView.PropertyChanged += (sender, e) => DialogResult = clinicianConsentsViewModel.OpenCloseView.WindowCloseResult;
         }
     }
 }
