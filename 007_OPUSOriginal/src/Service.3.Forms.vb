@@ -1,20 +1,8 @@
 Option Explicit On
-' Left out: members moved unchanged out of Service.3.vb; they wait for members of left-out code (PrintPatientInfo); GetTannlegeVaktenForm (frmTannlegevakt builds) stands in Service.Screens.vb again. Re-checked s7-T: GetHELFOLinkSettings builds (OPUS.Helfo.frm_Settings, 062) and stands in Service.3.vb; GetGalbemexLinkAppRec/GetGalbemexLinkSettings wait for OPUS.GalbemexLink.frm_ApplikasjonsLogg/frm_LinkSettings (stand nowhere), OpusGlobal_PrintPatientInfo for PrintPatientInfo, OpusGlobal_PrintExternalMessage for ExternalMessageTypesEnum.Consultation, New for OpusGlobal_PrintExternalMessage.
+' Left out: members moved unchanged out of Service.3.vb; they wait for members of left-out code (PrintPatientInfo); GetTannlegeVaktenForm (frmTannlegevakt builds) stands in Service.Screens.vb again. Re-checked s7-T: GetHELFOLinkSettings builds (OPUS.Helfo.frm_Settings, 062) and stands in Service.3.vb; GetGalbemexLinkSettings waits for OPUS.GalbemexLink.frm_LinkSettings (stands nowhere; s8: GetGalbemexLinkAppRec builds, 023's frm_ApplikasjonsLogg, and stands in Service.3.vb), OpusGlobal_PrintPatientInfo for PrintPatientInfo, OpusGlobal_PrintExternalMessage for ExternalMessageTypesEnum.Consultation, New for OpusGlobal_PrintExternalMessage.
 Imports OPUS.UI.General.PrintUI
 
 Partial Class Service
-    ''' <summary>
-    ''' The log form gets the shared connection and the current pubCID.
-    ''' </summary>
-    Public Function GetGalbemexLinkAppRec() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetGalbemexLinkAppRec
-        Try
-            Return New OPUS.GalbemexLink.frm_ApplikasjonsLogg(AdoCon, pubCID)
-        Catch ex As System.Exception
-            VisErr(ex)
-            Return Nothing
-        End Try
-    End Function
-
     Public Function GetGalbemexLinkSettings() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetGalbemexLinkSettings
         Try
             Return New OPUS.GalbemexLink.frm_LinkSettings

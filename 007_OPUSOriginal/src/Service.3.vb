@@ -113,6 +113,18 @@ ErrorHandler:
 
 
 
+    ''' <summary>
+    ''' The log form gets the shared connection and the current pubCID.
+    ''' </summary>
+    Public Function GetGalbemexLinkAppRec() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetGalbemexLinkAppRec
+        Try
+            Return New OPUS.GalbemexLink.frm_ApplikasjonsLogg(AdoCon, pubCID)
+        Catch ex As System.Exception
+            VisErr(ex)
+            Return Nothing
+        End Try
+    End Function
+
     Public Function GetHELFOLinkSettings() As System.Windows.Forms.Form Implements BusinessLogic.Interfaces.IClassicService.GetHELFOLinkSettings
         Try
             Return New OPUS.Helfo.frm_Settings

@@ -731,6 +731,7 @@ namespace OPUS.Main
             this.hELFOApplikasjonskvitteringerToolStripMenuItem.Size = new System.Drawing.Size(238, 22);
             this.hELFOApplikasjonskvitteringerToolStripMenuItem.Text = "HELFO applikasjonskvitteringer";
             this.hELFOApplikasjonskvitteringerToolStripMenuItem.Visible = false;
+            this.hELFOApplikasjonskvitteringerToolStripMenuItem.Click += new System.EventHandler(hELFOApplikasjonskvitteringerToolStripMenuItem_Click);
 
             //
             // mnuTannlegevakten

@@ -407,24 +407,6 @@ namespace OPUS.Main
                 return Guid.Empty;
         }
 
-        // waits for: 'Service' does not contain a definition for 'GetGalbemexLinkAppRec' and no accessible extension method 'GetGalbemexLinkAppRec' accepting a first argument of type 'Service' could be found
-        private void hELFOApplikasjonskvitteringerToolStripMenuItem_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                this.Refresh();
-
-                Form f = ClassicServiceObject.GetGalbemexLinkAppRec();
-
-                if (f != null)
-                    OpenForm(f, true, false, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'ExternalMessageController' does not contain a definition for 'GetAllUnreadMessages' and no accessible extension method 'GetAllUnreadMessages' accepting a first argument of type 'ExternalMessageController' could be found
         public void TimerEventProcessor(Object myObject,
                                         EventArgs myEventArgs)

@@ -373,6 +373,23 @@ namespace OPUS.Main
             frm.Show(this);
         }
 
+        private void hELFOApplikasjonskvitteringerToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+
+                Form f = ClassicServiceObject.GetGalbemexLinkAppRec();
+
+                if (f != null)
+                    OpenForm(f, true, false, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
         /// <summary>
         /// Link settings form
         /// </summary>

@@ -214,8 +214,6 @@ namespace OPUS.Main
             mnuRefEpi.Click += new System.EventHandler(mnuRefEpi_Click);
             // line 739
             this.mnuAuthorizationAssignment.Click += new System.EventHandler(this.mnuAuthorizationAssignment_Click);
-            // line 792
-            this.hELFOApplikasjonskvitteringerToolStripMenuItem.Click += new System.EventHandler(hELFOApplikasjonskvitteringerToolStripMenuItem_Click);
             // line 825
             this.mnuChildAllowanceReport.Click += new System.EventHandler(this.mnuChildAllowanceReport_Click);
             // line 836

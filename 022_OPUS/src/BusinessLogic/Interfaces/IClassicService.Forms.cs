@@ -24,6 +24,5 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
         void ExportDG();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
-        System.Windows.Forms.Form GetGalbemexLinkAppRec();
     }
 }

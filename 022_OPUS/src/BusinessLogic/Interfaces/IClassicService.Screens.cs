@@ -77,5 +77,7 @@ namespace OPUS.BusinessLogic.Interfaces
         System.Windows.Forms.Form GetClaimFK_FK65Plus_Patient();
         System.Windows.Forms.Form GetHELFOLinkSettings();
         System.Windows.Forms.Form GetTurnOverSurveyForm(bool isStartedFromElderix);
+        // s8: the log of HELFO's application receipts (023's frm_ApplikasjonsLogg) builds now.
+        System.Windows.Forms.Form GetGalbemexLinkAppRec();
     }
 }
