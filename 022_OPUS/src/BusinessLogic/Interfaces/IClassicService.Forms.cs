@@ -20,6 +20,5 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA050622_10();
         void ExportDG();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
-        System.Windows.Forms.Form GetGalbemexLinkAppRec();
     }
 }

@@ -82,5 +82,7 @@ namespace OPUS.BusinessLogic.Interfaces
         bool OKToOpenBalance(short loadType);
         System.Windows.Forms.Form GetChildDentalCareForm();
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
+        // s8: the log of HELFO's application receipts (023's frm_ApplikasjonsLogg) builds now.
+        System.Windows.Forms.Form GetGalbemexLinkAppRec();
     }
 }
