@@ -47,6 +47,7 @@ namespace OPUSMain.Tests
             MenuStrip strip = main.MainMenuStrip ?? main.Controls.OfType<MenuStrip>().First();
             ToolStripItem item = Find(strip.Items, name);
             var seen = new StringBuilder();
+            var closed = new System.Collections.Generic.List<Form>();
             using (var timer = new Timer { Interval = 100 })
             {
                 timer.Tick += (s, e) =>
@@ -58,11 +59,14 @@ namespace OPUSMain.Tests
                         seen.Append(f.GetType().Name).Append(' ').Append(text?.GetValue(f)).Append(' ').AppendLine(Environment.StackTrace);
                         f.DialogResult = DialogResult.Cancel;
                         f.Close();
+                        closed.Add(f);
                     }
                 };
                 timer.Start();
                 item.PerformClick();
             }
+            // Dialogs closed above and screens left open are disposed here, not by the finalizer thread (Mono's GDI+ fails there).
+            foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f != main).ToList().Concat(closed)) f.Dispose();
             return seen.ToString();
         }
     }

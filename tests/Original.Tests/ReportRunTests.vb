@@ -16,10 +16,13 @@ Public Class ReportRunTests
         Dim rpt As ActiveReport
         Using closer As New Timer With {.Interval = 200}
             AddHandler closer.Tick, Sub()
+                                        ' Only the message boxes: the run's own windows stay until it closes them.
                                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                             Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                            shown.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
-                                            f.Close()
+                                            If text IsNot Nothing Then
+                                                shown.Add(CStr(text.GetValue(f)))
+                                                f.Close()
+                                            End If
                                         Next
                                     End Sub
             closer.Start()
