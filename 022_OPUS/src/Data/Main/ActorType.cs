@@ -75,6 +75,8 @@ namespace OPUS.Data.Main
         Hygieniker = DentalHygienistCustomer,
         // 007's frmIsTrygdRegning searches the previous dentist and the insurance office under their Norwegian names (new).
         Tannlege = Dentist,
-        Trygdekontor = SocialInsuranceOffice
+        Trygdekontor = SocialInsuranceOffice,
+        // 007's rptFiKelaSV3SHM prints the active customer's name when it is a MainActor, the person actor a patient is (new).
+        MainActor = Patient
     }
 }
