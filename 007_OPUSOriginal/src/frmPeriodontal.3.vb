@@ -284,4 +284,153 @@ ErrorHandler:
         End With
     End Sub
 
+
+    Private Sub TDBNumbersChart_FetchCellStyle(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.FetchCellStyleEventArgs) Handles TDBNumbersChart.FetchCellStyle
+		Dim C1Col As C1.Win.C1TrueDBGrid.C1DataColumn
+		Dim intCompareVal As Short
+
+		If e.Col = 1 And e.Row = 0 Then
+			TDB1IntPos = 0
+		End If
+
+		' Columns 0 and 17 return before the increment, so they use no slot of strCompareData.
+		If e.Col = 0 Or e.Col = 17 Then
+			'1 before deepest value, than don't mark anything.
+			Exit Sub
+		End If
+
+		C1Col = TDBNumbersChart.Columns(e.Col)
+
+		If C1Col.CellValue(e.Row) = "X" Then
+			' constStrForeColour is a string, and CInt runs on every fetch, so it must hold an
+			' integer OLE colour.
+			e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+		ElseIf C1Col.CellValue(e.Row) = "-" Then 
+			e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+		Else 
+			' MyParodSettings.Item is indexed by the setting's enum value minus one.
+			If PerioCol.MyParodSettings.Item(ParodSettings.NR1 - 1).Value Then
+				' A missing previous value counts as 0, so any positive depth with no earlier
+				' reading shows in the worse colour.
+				If strCompareData(TDB1IntPos) = "" Then
+					intCompareVal = 0
+				Else 
+					intCompareVal = CShort(Val(strCompareData(TDB1IntPos)))
+				End If
+
+				' Deeper than the previous exam gets the worse colour, shallower gets
+				' constStrImpColour, and equal keeps the normal colour. For example, 5 against 4
+				' is worse and 3 against 4 is improved.
+				If Val(C1Col.CellValue(e.Row)) > intCompareVal Then
+                    e.CellStyle.ForeColor = constStrWorseColour
+                ElseIf Val(C1Col.CellValue(e.Row)) < intCompareVal Then
+					e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(constStrImpColour)
+				Else 
+					e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+				End If
+			ElseIf PerioCol.MyParodSettings.Item(ParodSettings.NR3 - 1).Value Then 
+				' Only used when the comparison setting is off. Depths of 4 and up get the
+				' highlight, and 3 or less stays normal.
+				If (Val(C1Col.CellValue(e.Row)) > 3) Then
+                    e.CellStyle.ForeColor = constStrPileBiggerThan
+                Else
+                    e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+                End If
+            Else
+                e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+            End If
+		End If
+
+		C1Col = Nothing
+		' Every cell in columns 1 to 16 uses one slot of strCompareData, "X" and "-" cells too.
+		' Skipping the increment for any of them would shift every later comparison by one cell.
+		TDB1IntPos += 1
+	End Sub
+
+	Private Sub TDBNumbersChart2_FetchCellStyle(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.FetchCellStyleEventArgs) Handles TDBNumbersChart2.FetchCellStyle
+		Dim C1Col As C1.Win.C1TrueDBGrid.C1DataColumn
+		Dim intCompareVal As Short
+		
+		If e.Col = 1 And e.Row = 0 Then
+			' Same index walk as TDBNumbersChart; see the rules there.
+			TDB1IntPos = 0
+		End If
+
+		If e.Col = 0 Or e.Col = 17 Then
+			'1 before deepest value, than don't mark anything.
+			Exit Sub
+		End If
+
+        C1Col = TDBNumbersChart2.Columns(e.Col)
+
+        If C1Col.CellValue(e.Row) = "X" Then
+            e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+        ElseIf C1Col.CellValue(e.Row) = "-" Then
+            e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+        Else
+            If PerioCol.MyParodSettings.Item(ParodSettings.NR1 - 1).Value Then
+                If strCompareData(TDB1IntPos) = "" Then
+                    intCompareVal = 0
+                Else
+                    intCompareVal = CShort(Val(strCompareData(TDB1IntPos)))
+                End If
+
+                If Val(C1Col.CellValue(e.Row)) > intCompareVal Then
+					e.CellStyle.ForeColor = constStrWorseColour
+				ElseIf Val(C1Col.CellValue(e.Row)) < intCompareVal Then 
+					e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(constStrImpColour)
+                Else
+                    e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+                End If
+            ElseIf PerioCol.MyParodSettings.Item(ParodSettings.NR3 - 1).Value Then 
+                If (Val(C1Col.CellValue(e.Row)) > 3) Then
+                    e.CellStyle.ForeColor = constStrPileBiggerThan
+                Else
+                    e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+                End If
+            Else
+                e.CellStyle.ForeColor = System.Drawing.ColorTranslator.FromOle(CInt(constStrForeColour))
+            End If
+        End If
+
+        C1Col = Nothing
+		TDB1IntPos += 1
+	End Sub
+
+    Private Function ShowDiff() As Boolean
+        On Error Resume Next
+        Dim intCurrentID, intNextID As Integer
+        With TabStrip1
+            If .TabCount > 0 Then
+                ' The tab Tag holds the key into PerioCol.
+                If Not .SelectedTab.Tag Is Nothing Then
+                    intCurrentID = CInt(.SelectedTab.Tag)
+                End If
+                ' The tab after the selected one is the exam it is compared with. The last tab has
+                ' none, so it gets -1.
+                If .SelectedIndex < .TabPages.Count - 1 Then
+                    If Not .TabPages(.SelectedIndex + 1).Tag Is Nothing Then
+                        intNextID = CInt(.TabPages(.SelectedIndex + 1).Tag)
+                    Else
+                        intNextID = -1
+                    End If
+                Else
+                    intNextID = -1
+                End If
+            End If
+            If .SelectedIndex = .TabPages.Count Then
+                ShowDiff = False
+            ElseIf objUOPeriodontal.ShowDeleted Or tsShowRed.Checked Then
+                ShowDiff = False
+            ElseIf intNextID <> -1 Then
+                ' Differences are shown only between exams of the same PType, and then only if the
+                ' comparison setting is on.
+                If PerioCol(CStr(intCurrentID)).PType = PerioCol(CStr(intNextID)).PType Then
+                    ShowDiff = PerioCol.MyParodSettings.Item(ParodSettings.NR1 - 1).Value
+                Else
+                    ShowDiff = False
+                End If
+            End If
+        End With
+    End Function
 End Class

@@ -209,4 +209,28 @@ Partial Friend Class frmPeriodontal
 
 #End Region
 
+
+    Private Sub mnuToolsAutomaticHalf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsAutomaticHalf.Click
+        ' Flips the menu check, stores it as the AutomaticHalf setting and persists the whole
+        ' settings group.
+        If mnuToolsAutomaticHalf.Checked = True Then
+            mnuToolsAutomaticHalf.Checked = False
+            PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartAutomaticHalf).Value = False
+        Else
+            mnuToolsAutomaticHalf.Checked = True
+            PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartAutomaticHalf).Value = True
+        End If
+        PerioCol.Setting.SaveSettingGroup(PerioCol.MyParodSettings)
+    End Sub
+
+    Private Sub mnuToolsShowButtonPress_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsShowButtonPress.Click
+        If mnuToolsShowButtonPress.Checked = True Then
+            mnuToolsShowButtonPress.Checked = False
+            PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowButtonPress).Value = False
+        Else
+            mnuToolsShowButtonPress.Checked = True
+            PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowButtonPress).Value = True
+        End If
+        PerioCol.Setting.SaveSettingGroup(PerioCol.MyParodSettings)
+    End Sub
 End Class
