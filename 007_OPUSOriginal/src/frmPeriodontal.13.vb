@@ -356,4 +356,77 @@ ErrorHandler:
 
     End Sub
 
+
+    Private Sub SetTemporaryToothData(ByVal intPerioIndex As Short, ByVal intToothNr As Short, ByVal intCell As Short, ByVal strExamine As String, ByVal varCharacter As Object, Optional ByVal intCurrentPos As Short = 0)
+
+        'this routine stores temporarily the data in the ParodontCollection
+        'as long as they are not saved, or the form is left
+        On Error GoTo ErrorHandler
+
+        Dim strToothNr As String
+        With PerioCol
+            ' Teeth are looked up by their number as a string key.
+            strToothNr = CStr(intToothNr)
+            ' An unknown examination code matches no case and stores nothing.
+            Select Case strExamine
+                Case CStr(clsUOPeriodontal.EXAM_DEPTH)
+                    .Item(intPerioIndex).Item(strToothNr).Depth(CShort(Val(intCell))) = PerioCol.AdjustValueToDB(varCharacter)
+                Case CStr(clsUOPeriodontal.EXAM_PLAQUE)
+                    .Item(intPerioIndex).Item(strToothNr).Plaque(CShort(Val(intCell))) = PerioCol.AdjustValueToDB(varCharacter)
+                Case CStr(clsUOPeriodontal.EXAM_RETRACTION)
+                    .Item(intPerioIndex).Item(strToothNr).Ret(CShort(Val(intCell))) = PerioCol.AdjustValueToDB(varCharacter)
+                Case CStr(clsUOPeriodontal.EXAM_SUPPURATION)
+                    'This item has a Boolean value in the database
+                    If varCharacter = "1" Then
+                        .Item(intPerioIndex).Item(strToothNr).Suppuration(CShort(Val(intCell))) = True
+                    Else
+                        .Item(intPerioIndex).Item(strToothNr).Suppuration(CShort(Val(intCell))) = False
+                    End If
+                Case CStr(clsUOPeriodontal.EXAM_BLEEDING)
+                    .Item(intPerioIndex).Item(strToothNr).Bleeding(CShort(Val(intCell))) = PerioCol.AdjustValueToDB(varCharacter)
+                Case CStr(clsUOPeriodontal.EXAM_MOB)
+                    ' Mobility is one value per tooth, so intCell is ignored here.
+                    .Item(intPerioIndex).Item(strToothNr).Mob = PerioCol.AdjustValueToDB(varCharacter)
+
+                    'Set the Boolean properties
+                Case CStr(clsUOPeriodontal.EXAM_SUBCALCULUS)
+                    If varCharacter = "1" Then
+                        .Item(intPerioIndex).Item(strToothNr).SubCalculus = True
+                    Else
+                        .Item(intPerioIndex).Item(strToothNr).SubCalculus = False
+                    End If
+                Case CStr(clsUOPeriodontal.EXAM_SUPRACALCULUS)
+                    If varCharacter = "1" Then
+                        .Item(intPerioIndex).Item(strToothNr).SupraCalculus = True
+                    Else
+                        .Item(intPerioIndex).Item(strToothNr).SupraCalculus = False
+                    End If
+
+                Case CStr(clsUOPeriodontal.EXAM_INV)
+                    ' Inv, AdvInv, PLI and GI are stored on the examination and not on a tooth
+                    ' entry. Inv and AdvInv are indexed by tooth number, while PLI and GI use
+                    ' intCurrentPos, which is 0 when omitted.
+                    .Item(intPerioIndex).Inv(intToothNr) = PerioCol.AdjustValueToDB(varCharacter)
+                Case CStr(clsUOPeriodontal.EXAM_ADV_INV)
+                    ' Cells 1 and 2 write AdvInv1, and any other cell writes AdvInv2.
+                    If intCell = 1 Or intCell = 2 Then
+                        .Item(intPerioIndex).AdvInv1(intToothNr) = PerioCol.AdjustValueToDB(varCharacter)
+                    Else
+                        .Item(intPerioIndex).AdvInv2(intToothNr) = PerioCol.AdjustValueToDB(varCharacter)
+                    End If
+                Case CStr(clsUOPeriodontal.EXAM_PLI)
+                    .Item(intPerioIndex).PLI(intCurrentPos) = PerioCol.AdjustValueToDB(varCharacter)
+                Case CStr(clsUOPeriodontal.EXAM_GI)
+                    .Item(intPerioIndex).GI(intCurrentPos) = PerioCol.AdjustValueToDB(varCharacter)
+            End Select
+        End With
+
+
+        Exit Sub
+
+' When a tooth key or index is not found, the value is not stored and the message is shown
+' instead.
+ErrorHandler:
+        ShowMessage(Err, Name)
+    End Sub
 End Class

@@ -64,4 +64,74 @@ Partial Friend Class frmPeriodontal
 
 
 
+
+    Private Sub cmdNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNext.Click
+        On Error GoTo ErrorHandler
+        Me.Cursor = Windows.Forms.Cursors.WaitCursor
+        ' Steps through the chart in this order: 18 down to 11, 21 up to 28, 48 down to 41, 31 up
+        ' to 38, then wraps from 38 back to 18. Zero means no tooth is marked yet, so the first
+        ' press lands on 18.
+        Select Case intMarkTooth
+            Case 0
+                intMarkTooth = 18
+            Case 11
+                intMarkTooth = 21
+            Case 28
+                intMarkTooth = 48
+            Case 41
+                intMarkTooth = 31
+            Case 38
+                intMarkTooth = 18
+            Case Else
+                ' Within 12..18 and 42..48 the walk runs downward and elsewhere upward, e.g. 15
+                ' goes to 14 and 25 goes to 26. The jumps between quadrants are the Case entries
+                ' above and must match these ranges.
+                If (intMarkTooth > 11 And intMarkTooth < 19) Or (intMarkTooth > 41 And intMarkTooth < 49) Then
+                    intMarkTooth = intMarkTooth - 1
+                Else
+                    intMarkTooth = intMarkTooth + 1
+                End If
+        End Select
+        ' The cursor is reset only after the history is shown; Exit Sub keeps the success path out
+        ' of ErrorHandler.
+        ShowToothHistory( False)
+        Me.Cursor = Windows.Forms.Cursors.Default
+        Exit Sub
+ErrorHandler:
+        Call ShowMessage(Err, "cmdNext_click")
+    End Sub
+
+    Private Sub cmdPrevious_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrevious.Click
+        On Error GoTo ErrorHandler
+        Me.Cursor = Windows.Forms.Cursors.WaitCursor
+        ' Exact reverse of the walk in cmdNext_Click, wrapping from 18 back to 38; each Case here
+        ' undoes one Case there.
+        Select Case intMarkTooth
+            Case 0
+                intMarkTooth = 18
+            Case 18
+                intMarkTooth = 38
+            Case 21
+                intMarkTooth = 11
+            Case 48
+                intMarkTooth = 28
+            Case 31
+                intMarkTooth = 41
+            Case Else
+                ' Ranges sit one lower than in cmdNext_Click, since going back within 11..17 and
+                ' 41..47 moves upward, e.g. 14 goes to 15 and 26 goes to 25.
+                If (intMarkTooth > 10 And intMarkTooth < 18) Or (intMarkTooth > 40 And intMarkTooth < 48) Then
+                    intMarkTooth = intMarkTooth + 1
+                Else
+                    intMarkTooth = intMarkTooth - 1
+                End If
+        End Select
+
+        ShowToothHistory( False)
+        Me.Cursor = Windows.Forms.Cursors.Default
+        Exit Sub
+
+ErrorHandler:
+        Call ShowMessage(Err, "cmdPrevious_click")
+    End Sub
 End Class
