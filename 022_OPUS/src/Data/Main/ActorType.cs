@@ -78,6 +78,8 @@ namespace OPUS.Data.Main
         Trygdekontor = SocialInsuranceOffice,
         // 056's archive list offers the specialist and hygienist customers under these names (EnumActorType).
         Speciality = SpecialistCustomer,
-        DentalHygienist = DentalHygienistCustomer
+        DentalHygienist = DentalHygienistCustomer,
+        // 007's rptFiKelaSV3SHM prints the active customer's name when it is a MainActor, the person actor a patient is (new).
+        MainActor = Patient
     }
 }
