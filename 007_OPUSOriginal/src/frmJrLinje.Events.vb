@@ -12,7 +12,8 @@ Partial Public Class frmJrLinje
     Private Sub cboAntall_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboAntall.TextChanged
         Dim sCombo As String = CType(Me.cboAntall, System.Windows.Forms.ComboBox).Text
         If sCombo Like "[1-9]" Or sCombo Like "[1-9][0-9]" Then
-            For x As Short = 1 To 99
+            ' LoadForm puts "1" to "99" at indexes 0 to 98 (frmNoEndreRefusjon's list starts at index 1).
+            For x As Short = 0 To CShort(Me.cboAntall.Items.Count - 1)
                 If Microsoft.VisualBasic.Compatibility.VB6.GetItemString(Me.cboAntall, x) = sCombo Then
                     CType(Me.cboAntall, System.Windows.Forms.ComboBox).SelectedIndex = x
                     Exit For

@@ -12,35 +12,17 @@ Partial Public Class frmJrLinje
         Lagre()
     End Sub
 
-    ' The treatment date and time pickers of a U/P line (LoadForm), as frmNoEndreRefusjon (a copy of this editor) shows
-    ' them: the date within the tariff year of the line's insurance system, the time list of that day.
+    ' The treatment date and time pickers of a U/P line (LoadForm: "own lists of start and stop times for registering the
+    ' working time when the treatment is saved"), shown as frmNoEndreRefusjon (a copy of this editor) shows them: today's
+    ' date and the time list of now, in five-minute steps (FillcboTime). That copy edits a saved Norwegian row and keeps
+    ' the date within its tariff year; a new line has no row yet, and its insurance system follows the date chosen
+    ' (dtpBehDato_ValueChanged).
     Private Sub VisRegBehTid()
-        dtpBehDato.MinDate = New Date(1994, 1, 1)
-        dtpBehDato.MaxDate = New Date(2050, 12, 31, 23, 59, 59)
         dtpBehDato.Value = Today
-        Dim dtAktTidspunkt As Date = Now
-        Dim iAktAr As Integer = Norsk.GetNOInsuranceListYear(InsuranceSystem)
-        dtpBehDato.Value = New Date(iAktAr, 1, 1)
-        dtpBehDato.MinDate = New Date(iAktAr, 1, 1)
-        dtpBehDato.MaxDate = New Date(iAktAr, 12, 31, 23, 59, 59)
-        If dtpBehDato.MaxDate.Year < Today.Year Then
-            dtpBehDato.Value = New Date(iAktAr, 12, 31)
-            dtAktTidspunkt = New Date(iAktAr, 12, 31, 23, 59, 59)
-        ElseIf dtpBehDato.MaxDate.Year = Today.Year Then
-            dtpBehDato.Value = Today
-            dtpBehDato.MaxDate = Today
-            dtAktTidspunkt = Now
-        End If
-        If IsDate(MainOpus.objJr.rs.Fields("BehDato").Value) Then
-            If CDate(MainOpus.objJr.rs.Fields("BehDato").Value).Year = dtpBehDato.MaxDate.Year Then
-                dtpBehDato.Value = CDate(CDate(MainOpus.objJr.rs.Fields("BehDato").Value).ToShortDateString)
-                dtAktTidspunkt = CDate(MainOpus.objJr.rs.Fields("BehDato").Value)
-            End If
-        End If
         dtpBehDato.Visible = True
         cboBehTime.Visible = True
         cmdFinnBehTid.Visible = True
-        Call FillcboTime(cboBehTime, 5, dtAktTidspunkt)
+        Call FillcboTime(cboBehTime, 5, Now)
     End Sub
 
     ' LoadForm selects the patient's Icelandic patient class (SikringsType1) among the classes FillcboIsRef put in cboRefIs.
