@@ -139,4 +139,56 @@ HentOrtoFunn_Error:
 
     End Sub
 
+    Private Sub pbTil_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbTil.Click
+        Dim Index As Short = pbTil.GetIndex(eventSender)
+
+        On Error GoTo pbTil_Click_Error
+
+        Dim nAO As OPUS.Data.Main.ActorType, nST As OPUS.[Global].SearchType
+
+        Select Case Index
+            Case 0 'pasient søk
+                nAO = OPUS.Data.Main.ActorType.Pasient
+                nST = OPUS.[Global].SearchType.DblClick
+            Case 2 'søk på lege
+                nAO = OPUS.Data.Main.ActorType.Lege
+                nST = OPUS.[Global].SearchType.Navn
+            Case Else
+                'spesialbehandling
+                If _oKode = 29392 Then
+                    HentSpesialister()
+                    Exit Sub
+                End If
+                nAO = OPUS.Data.Main.ActorType.Klinisk_avdeling
+                nST = OPUS.[Global].SearchType.DblClick
+
+        End Select
+
+        OpenSearchWindow(eventSender, nAO, False, False, nST)
+
+        ' A non-positive GLBLong means nothing was picked, so _TilID keeps its previous recipient.
+        ' HentHenvTil still runs either way.
+        If GLBLong > 0 Then
+            _TilID = GLBLong
+        End If
+
+        HentHenvTil()
+
+        Exit Sub
+pbTil_Click_Error:
+        Call VisErr("HenvNy, pbTil_Click")
+        Err.Clear()
+
+    End Sub
+
+    Private Sub _pbTil_3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _pbTil_3.Click
+
+        OpenSearchWindow(eventSender, OPUS.Data.Main.ActorType.Fagperson, False, False, OPUS.[Global].SearchType.DblClick)
+        If GLBLong > 0 Then
+            _TilID = GLBLong
+        End If
+        HentHenvTil()
+
+    End Sub
+
 End Class

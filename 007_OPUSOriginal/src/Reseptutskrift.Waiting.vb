@@ -6,6 +6,8 @@ Imports OPUS.UI.General
 Imports OPUS.Main
 
 Partial Friend Class Reseptutskrift
+
+
     Private Sub Print()
 
         Dim Melding As String
@@ -114,6 +116,10 @@ Partial Friend Class Reseptutskrift
 
     End Sub
 
+    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
+        Print()
+    End Sub
+
     Private Sub cmdPriority_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPriority.Click
         Try
             If _opusDbCountry = OPUS.Main.OpusCountry.Norway Then
@@ -205,10 +211,5 @@ Partial Friend Class Reseptutskrift
             ErrMod.VisErr(Me, ex, "Reseptutskrift.cmdPriority_Click")
         End Try
     End Sub
-
-    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
-        Print()
-    End Sub
-
 
 End Class

@@ -323,6 +323,29 @@ Partial Friend Class frmDKDiagnostic
 	Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
 		Me.Close()
 	End Sub
+
+	''' <summary>
+	''' Index 0 is Save. Index 1 is the print-only button shown when DontShowSave is set.
+	''' </summary>
+	Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
+		Dim Index As Short = cmdSave.GetIndex(eventSender)
+		
+        Select Case Index
+            Case 0
+                ' Saving comes first. If SaveData throws, printing and Close are not reached and
+                ' the form stays open.
+                SaveData()
+                ' The print tick box only matters when saving. The print-only button always
+                ' prints.
+                If chkPrint.CheckState = System.Windows.Forms.CheckState.Checked Then
+                    PrintDiagnostic()
+                End If
+                Me.Close()
+            Case 1
+                PrintDiagnostic()
+                Me.Close()
+        End Select
+	End Sub
 	
 	
 	Private Sub frmDKDiagnostic_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

@@ -51,6 +51,16 @@ Partial Friend Class frmEndreJrBel
             UpdateSio10T()
         End If
     End Sub
+
+    Private Sub PrepareForPermissions()
+        _canChangePrice = PermissionProvider.HasAccess(OPUS.Global.OpusGlobal.Instance.Permission, OPUS.Main.Entity.SeTVR2008Settings, OPUS.Main.Permission.CanChangePrice)
+        _canChangePricelist = PermissionProvider.HasAccess(OPUS.Global.OpusGlobal.Instance.Permission, OPUS.Main.Entity.SeTVR2008SelectFee, OPUS.Main.Permission.CanChangePrice)
+
+        ' Also blocks paste through shortcuts and the context menu.
+        If _canChangePrice = False Then
+            txtPrice.ShortcutsEnabled = False
+        End If
+    End Sub
     Private Sub txtPrice_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.Enter
         If Not bLoaded Then
             Exit Sub
@@ -270,6 +280,102 @@ Partial Friend Class frmEndreJrBel
 
         FKCheckPatient()
         UpdateSio10T()
+    End Sub
+
+    ''' <summary>
+    ''' Reloads the lists, then sets the cost sharing from the patient's dental care contract.
+    ''' </summary>
+    Private Sub cboDiagnose_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDiagnose.SelectedValueChanged
+        If Not loadingSeTVR2008PriceList Then
+            Dim treatment As String = ""
+            Dim alternateTreatment As String = ""
+            If Not Me.cboTreatment.SelectedValue Is Nothing Then
+                treatment = Me.cboTreatment.SelectedValue
+            End If
+            If Not Me.cboAlternateTreatment.SelectedValue Is Nothing Then
+                alternateTreatment = Me.cboAlternateTreatment.SelectedValue
+            End If
+
+            ' Avlästa priser
+            LoadReferencepriseListTreatment(treatment)
+            LoadcboAlternateTreatment(alternateTreatment)
+
+            ' TVR2008
+            Dim contract As SeDentalCareContract = CType(OpusGlobal.Instance.ActiveCustomerHandler, PatientHandler).FkPatientData.DentalCareContract
+            ' The contract counts only when active and today lies strictly between its start and
+            ' end dates.
+            If contract.SeDentalCareContractDiagnosis.Count > 0 AndAlso (contract.Active And contract.StartDate < Now And contract.EndDate > Now) Then
+                Dim diagInContract As Boolean = False
+                For Each diagnosis As SeDentalCareContractDiagnosis In contract.SeDentalCareContractDiagnosis
+                    If diagnosis.DiagnosisCode = Me.cboDiagnose.SelectedValue Then
+                        diagInContract = True
+                    End If
+                Next
+                ' BID on the journal row decides whether the contract belongs to this clinic or
+                ' another one, which sets the cost sharing below.
+                If contract.BusinessID = objJr.rs.Fields("BID").Value Then
+                    ' Same clinic: a contract diagnosis forces Subscription, any other forces
+                    ' Normal. Another clinic: a contract diagnosis forces Patient 100%, otherwise
+                    ' the user is only asked to leave Patient 100%. Each change of Checked fires
+                    ' the option handlers.
+                    If diagInContract Then
+                        If Not Me.optTVR2008Subscription.Checked Then
+                            UserMessage.ShowInformation("Patienten har ett abonnemang där denna diagnos ingår." & vbCrLf & "Fördelningen sätts automatiskt till Abonnemang")
+                            Me.optTVR2008Subscription.Checked = True
+                        End If
+                    Else
+                        If Not Me.optTVR2008.Checked Then
+                            UserMessage.ShowInformation("Patienten har ett abonnemang där denna diagnos inte ingår." & vbCrLf & "Fördelningen sätts automatiskt till Normal")
+                            Me.optTVR2008.Checked = True
+                        End If
+                    End If
+                Else
+                    If diagInContract Then
+                        If Not Me.optTVR2008Patient.Checked Then
+                            UserMessage.ShowInformation("Patienten har ett abonnemang hos en annan tandläkare där denna diagnos ingår. Försäkringskassan ger ingen ersättning för denna diagnos." & vbCrLf & "Fördelningen sätts automatiskt till Patient 100%")
+                            Me.optTVR2008Patient.Checked = True
+                        End If
+                    Else
+                        If Me.optTVR2008Patient.Checked Then
+                            If UserMessage.ShowQuestion("Patienten har ett abonnemang hos en annan tandläkare där denna diagnos inte ingår." & vbCrLf & _
+                                                     "Ska fördelningen sättas till Normal?") = Windows.Forms.DialogResult.Yes Then
+                                Me.optTVR2008.Checked = True
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+            UpdateSio10T()
+        End If
+        ' This check lies outside the loading guard, so it runs even while the lists are being
+        ' rebuilt, once the combo is bound.
+        If Me.cboDiagnose.DisplayMember <> "" And Me.cboDiagnose.ValueMember <> "" Then
+            If Me.cboDiagnose.SelectedValue <> 0 Then
+                Dim dsTemp As DataSet = OPUS.Global.OpusGlobal.Instance.DentalWebService.GetSeFKPatientByActorID(CType(OPUS.Global.OpusGlobal.Instance.ActiveCustomer, OPUS.Data.Main.Actor).ActorID)
+                If dsTemp.Tables("SeDentalcareContract").Rows.Count Then
+                    For Each drFK As DataRow In dsTemp.Tables("SeDentalcareContract").Rows
+                        If CBool(drFK("Active")) Then
+                            ' Only active contracts at another organisation number count; a
+                            ' warning is shown for each matching diagnosis row, so duplicate rows
+                            ' repeat it.
+                            If drFK("OrganizationNumber") <> CType(OPUS.Global.OpusGlobal.Instance.ActiveBusiness, MainActor).OrgNo Then
+                                'Kontrollerar att diagnosen är med i FK Avtalet
+                                Dim drSeDentalcareContract() As DataRow = drFK.GetChildRows("SeDentalcareContractDiagnosis")
+                                If drSeDentalcareContract.Length Then
+                                    For Each drSeDentalcareContractDiagnosis As DataRow In drSeDentalcareContract
+                                        If drSeDentalcareContractDiagnosis("diagnosisCode") = Me.cboDiagnose.SelectedValue Then
+                                            UserMessage.ShowWarning("Denna diagnosen ingår i ett abonnemang hos en annan tandläkare." & vbCrLf & "Behandlingen sätts automatiskt till Patient 100%")
+                                            Me.optTVR2008Patient.Checked = True
+                                        End If
+                                    Next
+                                End If
+                            End If
+                        End If
+                    Next
+                End If
+
+            End If
+        End If
     End Sub
 
     Private Sub cboAlternateTreatment_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboAlternateTreatment.SelectedValueChanged

@@ -42,6 +42,165 @@ Partial Friend Class frmEndreJrBel
 		End If
 	End Sub
 
+    Private Sub frmEndreJrBel_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        Dim i As Short
+
+        PrepareForPermissions()
+
+        sTranslate()
+		
+		' Minute choices run 5 to 120 in steps of 5, giving 24 entries.
+		For i = 5 To 120 Step 5
+			txtMin.Items.Add(CStr(i))
+		Next i
+		
+        fordelingLoaded = Ikkenull(objJr.rs("Fordeling").Value)
+        _isCompensation67 = OPUS.BusinessLogic.Helpers.SioValidatorHelper.IsCompentation67(objPas.PasFDato, fordelingLoaded)
+        If _isCompensation67 = False Then
+            optTVR2008Compensation67.Visible = False
+        End If
+
+        _toothPosition = Convert.ToString(objJr.rs("Tann").Value)
+        ' ToothPosition takes precedence over Tann whenever the two differ.
+        If _toothPosition <> (Convert.ToString(objJr.rs("ToothPosition").Value)) Then
+            _toothPosition = Convert.ToString(objJr.rs("ToothPosition").Value)
+        End If      
+		If UpgradeSupport.OpusLang = 3 Then
+			txtDKSFU.Visible = True
+			lblKela.Visible = True
+			' A record with nonzero Debitering shows a message and closes the form.
+			If CInt(IkkeNullTall(objJr.rs("Debitering").Value)) <> 0 Then
+                OPUS.UI.General.UserMessage.ShowInformation(UpgradeSupport.LoadResString(7556))
+				Me.Close()
+			End If
+		Else
+			txtDKSFU.Visible = False
+			lblKela.Visible = False
+		End If
+		
+		ShowToothTechnique()
+		
+        If OpusLang = 1 And IkkeNullTall(objJr.rs("InsuranceSystem").Value) = 200807 Then
+            If IsDBNull(objJr.rs("InsuranceList_GUID").Value) Then
+                OPUS.UI.General.LoadComboBox.LoadCboInsuranceList(cboInsurancelist, GetCurrentInsuranceList)
+            Else
+                OPUS.UI.General.LoadComboBox.LoadCboInsuranceList(cboInsurancelist, New Guid(CStr(objJr.rs("InsuranceList_GUID").Value)))
+            End If
+
+            Dim dt As DataTable = cboInsurancelist.DataSource
+
+            ' Removing a row while For Each walks dt.Rows breaks the enumeration, so the loop
+            ' starts over after each removal until only rows whose InsuranceSystem is "200807"
+            ' remain.
+            Again:
+            For Each rowItem As DataRow In dt.Rows
+                If rowItem("InsuranceSystem") <> "200807" Then
+                    dt.Rows.Remove(rowItem)
+                    GoTo Again
+                End If
+            Next
+
+            cboInsurancelist.DataSource = dt
+
+            SetInsuranceSystem()
+
+            ' Runs after the list is filtered and SetInsuranceSystem has run, so it uses the final
+            ' selected insurance list.
+            dsReferencePriceList = OPUS.Global.OpusGlobal.Instance.DentalWebService.GetReferencePriceList(cboInsurancelist.SelectedValue)
+
+            useSpecializedRefPrice = rowHasSpecRefPrice()
+
+
+            If useSpecializedRefPrice Then
+                Dim iPrisType As Integer = 0
+                If Not IsDBNull(objJr.rs("PriceType").Value) Then
+                    iPrisType = (objJr.rs("PriceType").Value)
+                End If
+                cbUseHighRefPrice.Visible = True
+                ' PriceType 1 means the high reference price was chosen.
+                If iPrisType = 1 Then
+                    cbUseHighRefPrice.Checked = True
+                End If
+
+            Else
+                cbUseHighRefPrice.Visible = False
+                ' The hidden checkbox leaves a gap, so the reference price label and box move up
+                ' into it.
+                lblReferencePrice.Location = New Point(6, 176)
+                txtReferencePrice.Location = New Point(72, 176)
+            End If
+            SetTVR2008()
+        Else
+            ' Outside this insurance system the form is narrowed by 150, and both buttons move
+            ' left by the same amount.
+            Me.Width = CInt(Me.Width - 150)
+            OKPB.Left = CInt(OKPB.Left - 150)
+            AvbrytPB.Left = CInt(AvbrytPB.Left - 150)
+
+            Dim selectedInsurancelist As Guid
+
+            If OpusLang = 3 Then
+                If Today.Year >= 2023 Then
+                    selectedInsurancelist = Guid.Empty
+                Else
+                    selectedInsurancelist = GetCurrentInsuranceList()
+                End If
+            Else
+                selectedInsurancelist = GetCurrentInsuranceList()
+            End If
+
+            OPUS.UI.General.LoadComboBox.LoadCboInsuranceList(cboInsurancelist, selectedInsurancelist)
+
+            cbUseHighRefPrice.Visible = False
+            lblReferencePrice.Location = New Point(6, 176)
+            txtReferencePrice.Location = New Point(72, 176)
+        End If
+
+        If IsDBNull(objJr.rs("PriceList_GUID").Value) Then
+            OPUS.UI.General.LoadComboBox.LoadCboPriceList(cboPricelist, True)
+        Else
+            OPUS.UI.General.LoadComboBox.LoadCboPriceList(cboPricelist, New Guid(CStr(objJr.rs("PriceList_GUID").Value)))
+        End If
+
+        ' Prices are filled before the fee level is chosen, because checking an option raises
+        ' CheckedChanged, which calls ShowAmount.
+        FillPrices()
+
+		
+		If objJr.rs("Takst").Value IsNot System.DBNull.Value Then
+			Select Case objJr.rs("Takst").Value
+                Case "H"
+                    HøyOpt.Checked = True
+                Case "M"
+                    MiddelsOpt.Checked = True
+                Case "L"
+                    LavOpt.Checked = True
+                Case "E"
+                    EgenOpt.Checked = True
+                Case "T"
+                    TidsdebOpt.Checked = True
+            End Select
+		Else
+			' A record with no Takst opens with own fee selected.
+			EgenOpt.Checked = True
+		End If
+		
+		If Not IsDBNull(objJr.rs("TidsDebTid").Value) Then
+			txtMin.Text = objJr.rs("TidsDebTid").Value
+		End If
+
+        ' The stored fee is used only when choosing the fee level left the price box empty.
+        If (txtPrice.Text = "") AndAlso (Not IsDBNull(objJr.rs("Hon").Value)) Then
+			txtPrice.Text = objJr.rs("Hon").Value
+		End If
+		
+		' Keeps the price list index from load time.
+		_loadedPricelistIndex = cboPricelist.SelectedIndex
+		
+		' Set last so that code reading bLoaded can tell the form is still loading.
+		bLoaded = True
+	End Sub
+
 
 	
 	

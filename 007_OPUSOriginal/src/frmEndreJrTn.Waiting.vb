@@ -1,3 +1,5 @@
+' Left out: OKPB_Click, moved unchanged out of frmEndreJrTn.vb, waits for SnomedCTStat (the SNOMED statistics of a saved
+' row), which stands nowhere in this branch; Journal's pieces (issue 37) call it too (s8; the load came back).
 Option Strict Off
 Option Explicit On
 ' Left out: frmEndreJrTn's members moved unchanged; they wait for: 'FillcboISO3950Sites' is not a member of 'JOURNAL1' (the Load),
@@ -5,34 +7,6 @@ Option Explicit On
 Imports ADODB
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Friend Class frmEndreJrTn
-
-	Private Sub frmEndreJrTn_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-
-		Translate()
-        If (UpgradeSupport.OpusLang = 4) Then
-            JOURNAL1.FillcboISO3950Sites(cboJaw, True)
-            cboJaw.Width = 160
-            cboJaw.Enabled = True
-        Else
-            JOURNAL1.FillJawCbo(cboJaw, True)
-        End If
-        Tann = CShort(DataKonv.IkkeNullTall(objJr.rs.Fields("Tann").Value))
-
-        setTenner()
-
-        On Error Resume Next
-        ' Stored values above 48 are shifted down by 40, so 55 checks button 15 and 85 checks
-        ' button 45. A value with no button raises an error that is skipped, which leaves no
-        ' button checked.
-        If Tann > 0 Then
-            If Tann > 48 Then
-                Tann = Tann - 40
-            End If
-            rb(Tann).Checked = True
-        End If
-        SetJaw(Tann)
-
-    End Sub
 
     Private Sub OKPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKPB.Click
         On Error GoTo Feil

@@ -13,6 +13,34 @@ Partial Friend Class frmEndreJrTn
 
 	End Sub
 
+	Private Sub frmEndreJrTn_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+
+		Translate()
+        If (UpgradeSupport.OpusLang = 4) Then
+            JOURNAL1.FillcboISO3950Sites(cboJaw, True)
+            cboJaw.Width = 160
+            cboJaw.Enabled = True
+        Else
+            JOURNAL1.FillJawCbo(cboJaw, True)
+        End If
+        Tann = CShort(DataKonv.IkkeNullTall(objJr.rs.Fields("Tann").Value))
+
+        setTenner()
+
+        On Error Resume Next
+        ' Stored values above 48 are shifted down by 40, so 55 checks button 15 and 85 checks
+        ' button 45. A value with no button raises an error that is skipped, which leaves no
+        ' button checked.
+        If Tann > 0 Then
+            If Tann > 48 Then
+                Tann = Tann - 40
+            End If
+            rb(Tann).Checked = True
+        End If
+        SetJaw(Tann)
+
+    End Sub
+
 
     Private Sub FillToothPosition()
         Dim x, y As Short

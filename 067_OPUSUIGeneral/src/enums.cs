@@ -240,6 +240,8 @@ namespace OPUS.UI.General
 		Automatic = Standard,
 		// 007's frmSnomedToothHealthStatus prints its statistics grid as a plain report with it: the Standard profile.
 		BasisUtskrift = Standard,
+		// 007's frmDKDiagnostic prints the Danish diagnostic form (rptDKDiagnostic) with it: the plain report profile (s8).
+		Diagnostic = Standard,
 		// 032's ExaminationFormObject prints the dental examination with it; its twin in 049 prints the same report as Report.
 		DentalExamination = Report,
 		// 055's frmPrintRecallCard prints the recall cards (rptRecallCard) with it: the RecallCard profile.

@@ -39,7 +39,11 @@ namespace OPUS.Global
         // The name that 007's UpgradeSupport/MainOpus, 006 and 032's frmSearch use for the standard search.
         Normal = Standard,
         // 007's frmEpicrisis opens the receiver and copy-to searches with no special type: the standard search (s7-b).
-        None = Standard
+        None = Standard,
+        // 007's HenvNy (s8) opens the patient and department searches picking on a double click, and the doctor search
+        // by name; no value in the first commit: new.
+        DblClick = 4,
+        Navn = 5
     }
 
     public enum enumCustomerChangedType

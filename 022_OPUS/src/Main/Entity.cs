@@ -801,6 +801,14 @@ namespace OPUS.Main
         // the journal's price and price list entities and the manual discount.
         FTreatment_EditPrice = Journal_Price,
         fTreatment_EditPrisliste = Journal_PriceList,
-        fTreatment_EditDiscount = Economy_ManualDiscount
+        fTreatment_EditDiscount = Economy_ManualDiscount,
+        // 007's frmEndreJrBel (s8) asks the same two rights of the row's amount and price list under these names.
+        SeTVR2008Settings = Journal_Price,
+        SeTVR2008SelectFee = Journal_PriceList,
+        // 007's frm_FlyttHenvisning (s8) shows the patient's conversation, procedure and examination rows (status PSD, PSP,
+        // PSU) only with read access to these; no seed or upgrade step registers them: new (numbers well clear of the last).
+        PasientSamtale = 1511,
+        PasientProsedyre = 1512,
+        PasientUndersokelse = 1513
     }
 }

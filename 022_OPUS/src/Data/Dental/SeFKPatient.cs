@@ -15,7 +15,12 @@ namespace OPUS.Data.Dental
         {
             if (ds != null && ds.Tables.Contains("SeFkPatientActor") && ds.Tables["SeFkPatientActor"].Rows.Count > 0)
                 _row = ds.Tables["SeFkPatientActor"].Rows[0];
+            DataTable contracts = ds != null && ds.Tables.Contains("SeDentalCareContract") ? ds.Tables["SeDentalCareContract"] : null;
+            DentalCareContract = new SeDentalCareContract(contracts != null && contracts.Rows.Count > 0 ? contracts.Rows[0] : null);
         }
+
+        /// <summary>The patient's dental care contract (the first row, as TandenFacade_v6 keeps one per patient; s8).</summary>
+        public SeDentalCareContract DentalCareContract { get; private set; }
 
         /// <summary>Set while a claim reserves the first resp. second subsidy; not stored.</summary>
         public bool ATB1Reserved { get; set; }

@@ -75,6 +75,13 @@ namespace OPUS.Data.Main
         Hygieniker = DentalHygienistCustomer,
         // 007's frmIsTrygdRegning searches the previous dentist and the insurance office under their Norwegian names (new).
         Tannlege = Dentist,
-        Trygdekontor = SocialInsuranceOffice
+        Trygdekontor = SocialInsuranceOffice,
+        // 007's HenvNy (s8) searches a referral's receiver among doctors, clinical departments and other professionals;
+        // no value in the first commit: new, the next unused numbers.
+        Lege = 61,
+        Klinisk_avdeling = 62,
+        Fagperson = 63,
+        // 007's frmTrygdRef (s8) searches the insurance office among every actor (patients and suppliers): Any.
+        PatientPatientAndSupplier = Any
     }
 }
