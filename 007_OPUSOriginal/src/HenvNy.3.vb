@@ -414,4 +414,18 @@ Feil:
         ErrMod.VisErr("HenvNy, HentHenvTil")
         Err.Clear()
     End Sub
+    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
+        Try
+            ' Only a saved referral can be printed; printing closes the dialog with OK.
+            If _ID <> 0 Then
+                PrintHenvisning(_ID)
+                Me.DialogResult = Windows.Forms.DialogResult.OK
+                Me.Close()
+            End If
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "HenvNy, cmdPrint_Click")
+            Err.Clear()
+        End Try
+    End Sub
+
 End Class
