@@ -22,6 +22,9 @@ Partial Friend Class frmSnomedToothHealthStatus
     Dim showLibretto As Boolean = False
     Dim showChild2011 As Boolean = False
 
+    Private WithEvents _librettoXmlGenerator As LibrettoXmlGenerator
+    Private WithEvents _Child2011USXmlGenerator As Child2011USXmlGenerator
+    Private WithEvents _Child2011EPIXmlGenerator As Child2011EPIXmlGenerator
 
 #Region "Windows Form Designer generated code "
 #End Region
