@@ -35,9 +35,9 @@ Partial Public Class frmJrLinje
         Next
     End Sub
 
-    ' SaveData (Norway): the public refund of the line, as frmNoEndreRefusjon.LagreNorsk08 writes it from the same controls
-    ' (coverage, tariff number, price level, minutes, refund group, free-card/direct debit, surcharge); the amounts follow
-    ' the amount-only-once rule of the other languages' branches (tooth item i).
+    ' SaveData (Norway): the public refund of the line, as frmNoEndreRefusjon.LagreNorsk/LagreNorsk08 write it from the same
+    ' controls (coverage, tariff number, price level, minutes, technician amount, refund group, free-card/direct debit,
+    ' surcharge); the amounts follow the amount-only-once rule of the other languages' branches (tooth item i).
     Private Sub LagreNorsk(ByVal i As Short)
         Dim rs As ADODB.Recordset = MainOpus.objJr.rs
         If cboDekning.SelectedIndex > 0 Then
@@ -65,6 +65,10 @@ Partial Public Class frmJrLinje
             Else
                 rs.Fields("TidsDebTid").Value = DBNull.Value
             End If
+            ' A technician amount typed replaces RefHon (0 stores none).
+            If txtTandTeknik.Visible AndAlso Trim(txtTandTeknik.Text) <> "" Then
+                rs.Fields("RefHon").Value = IIf(CDbl(Trim(txtTandTeknik.Text)) <> 0, CDbl(Trim(txtTandTeknik.Text)), DBNull.Value)
+            End If
             If cboAntall.Text <> "" And IsNumeric(cboAntall.Text) Then rs.Fields("CodeX").Value = cboAntall.Text
             rs.Fields("Fordeling").Value = VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
             Select Case VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
@@ -73,7 +77,10 @@ Partial Public Class frmJrLinje
                 Case Else
                     rs.Fields("Refusjon").Value = VB6.GetItemData(cboRef, cboRef.SelectedIndex)
             End Select
-            If chkFrikort.CheckState = CheckState.Checked Then
+            ' Free-card debit "F" only for the coverages that allow it (frmNoEndreRefusjon: 1 and 9-12 under IS2007, 11, 12
+            ' and 18 from 2008), before direct debit "D".
+            Dim frikortCoverages() As Integer = IIf(InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2007, New Integer() {1, 9, 10, 11, 12}, New Integer() {11, 12, 18})
+            If chkFrikort.CheckState = CheckState.Checked AndAlso Array.IndexOf(frikortCoverages, CInt(VB6.GetItemData(cboDekning, cboDekning.SelectedIndex))) >= 0 Then
                 rs.Fields("Debitering").Value = "F"
             ElseIf chkDirekte.CheckState = CheckState.Checked Then
                 rs.Fields("Debitering").Value = "D"
@@ -108,18 +115,16 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    ' SaveData (Finland): the Kela refund SettFiPriser put in txtDKSFU goes to FKHon (amount-only-once rule), with the
-    ' line's Kela insurance code (TakstIDRef), the chosen Kela insurance type (Fordeling, the optFiKela choice SettFiPriser
-    ' reads) and the opening-hours charge (AdditionalCharge, JOURNAL1.AdditionalCharge) when its frame is shown.
+    ' SaveData (Finland): the Kela refund SettFiPriser put in txtDKSFU goes to FKHon (amount-only-once rule) with the Kela
+    ' insurance type it priced by (Fordeling: the checked optFiKela, else the patient's, as SettFiPriser chooses; the journal
+    ' shows 0/1 as private, 2 as insured, 3 as veteran). The Kela code and the opening-hours charge SaveData writes itself.
     Private Sub LagreFinsk(ByVal i As Short)
         Dim rs As ADODB.Recordset = MainOpus.objJr.rs
-        If txtIncuranceCode.Text <> "" Then rs.Fields("TakstIDRef").Value = txtIncuranceCode.Text
-        For n As Short = 0 To 3
-            If optFiKela(n).Checked Then rs.Fields("Fordeling").Value = CStr(n)
+        Dim kelaType As Integer = UpgradeSupport.objPas.SikringsType1
+        For n As Short = 3 To 0 Step -1
+            If optFiKela(n).Checked Then kelaType = n
         Next
-        If fraOpeningHours.Visible AndAlso cboOpeningHours.SelectedIndex <> -1 Then
-            rs.Fields("AdditionalCharge").Value = CStr(VB6.GetItemData(cboOpeningHours, cboOpeningHours.SelectedIndex))
-        End If
+        rs.Fields("Fordeling").Value = CStr(kelaType)
         If chkAmountOnlyOnce.CheckState = CheckState.Checked And i = 0 Or chkAmountOnlyOnce.CheckState = CheckState.Unchecked Then
             rs.Fields("FKHon").Value = IIf(IsNumeric(txtDKSFU.Text), Val(txtDKSFU.Text), DBNull.Value)
         End If
