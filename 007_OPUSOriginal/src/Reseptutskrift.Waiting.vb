@@ -1,5 +1,8 @@
 ' Left out: members moved unchanged out of Reseptutskrift.frm.2.vb and Reseptutskrift.frm.vb; they wait for the printing in RALLAVIK/Original/Reseptutskrift.vb (LagResept, LagMiniResept, left out: rpt* reports, issue 15) and for what stands nowhere (IsMedChosen, the frmPriority window).
 ' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: Print: BC30451 'IsMedChosen' is not declared; cmdPriority_Click: BC30002 Type 'frmPriority' is not defined; cmdPrint_Click: BC30455 Argument not specified for parameter 'FileNumber' of 'Public Sub Print(FileNumber As Integer, ParamArray Output As Object())'.
+' Re-checked s8: RALLAVIK/Original/Reseptutskrift.vb joins under OPUS.Original once its fields (the root pieces declare them under
+' OPUS names) are dropped and its RallavikCountry read as OpusCountry; LagResept then needs SetupPrescription (the
+' prescription's medicines into the Swedish and Finnish reports), which stands nowhere, as IsMedChosen and frmPriority do.
 Imports Opus.DataAdapter
 Imports OPUS.UI
 Imports OPUS.UI.General
