@@ -4,6 +4,9 @@
 ' VisDirekte, VisRefCombo, VisBelopNavn, CheckInsurance, FillcboNODekning and frmJrBehTid (both stand now, s7-E), _editMode.Undefined and the
 ' Norsk enum members None/HTYPE, which stand nowhere in the build.
 ' Re-checked s7-T: cmdFinnBehTid_Click and cboNoTrygdetakst_SelectedIndexChanged (frmNoEndreRefusjon.vb) came back. 20 wait; first errors: CheckInsurance, tBel_TextChanged, txtMin_SelectedIndexChanged ...: BC30451 'SettNoPriser' is not declared; HentNoTrRef_, cboDekning_SelectedIndexChanged, HentNoTrRef: BC30451 'VisNoTrRef' is not declared; OKPB_Click: BC30456 'None' is not a member of 'Norsk.OpusNInsuranceSystem'; frmNoEndreRefusjon_Load: BC30451 'VisFrikort09' is not declared; cmdFinnRefTakst_Click: BC30451 'VelgNoTrRef' is not declared; dtpBehDato_ValueChanged: BC30451 'CheckInsurance' is not declared.
+' Re-checked s8: Norsk.PasHarFrikort stands now (frmJrLinje's load calls it too); 20 wait, 97 errors, 66 of them SettNoPriser
+' (one 3000-line member of frmJrLinje, its only copy), then VisNoTrRef, VisFrikort08-24, VelgNoTrRef, VisData, VisDirekte,
+' VisRefCombo, VisBelopNavn, _editMode.Undefined and OpusNInsuranceSystem.None/HTYPE.
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility.VB6
 
