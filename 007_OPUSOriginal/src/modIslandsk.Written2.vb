@@ -4,19 +4,21 @@ Option Explicit On
 Partial Module modIslandsk
 
     ' The refund percent of an Icelandic orthodontic refund class (SettIsPriser's coverage 1, ShowFordelningText's
-    ' distribution 1), beside SetRefundRateIs for the patient classes. No rate for these classes stands in any file, so
-    ' each is read from its own record setting (9000/48-51, RecordSettings.IsOrthoRefundRate*); an unset one, and EALM (no
-    ' refund class), give no refund.
+    ' distribution 1), beside SetRefundRateIs for the patient classes. No rate for these classes stands in any file: each is
+    ' the class's record setting (group 5000, RecordSettings.ISOrthoRefundRate*, as issue 37's Journal work reads it);
+    ' EALM (no refund) and a class without a setting give 0.
     Public Function SetRefundRateOrthoIs(ByVal RefClass As OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs) As Integer
-        Dim key As OPUS.Main.RecordSettings
+        Dim setting As OPUS.Main.RecordSettings
         Select Case RefClass
-            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO11 : key = OPUS.Main.RecordSettings.IsOrthoRefundRateORTO11
-            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO101 : key = OPUS.Main.RecordSettings.IsOrthoRefundRateORTO101
-            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO102 : key = OPUS.Main.RecordSettings.IsOrthoRefundRateORTO102
-            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO103 : key = OPUS.Main.RecordSettings.IsOrthoRefundRateORTO103
+            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO11 : setting = OPUS.Main.RecordSettings.ISOrthoRefundRateORTO11
+            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO101 : setting = OPUS.Main.RecordSettings.ISOrthoRefundRateORTO101
+            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO102 : setting = OPUS.Main.RecordSettings.ISOrthoRefundRateORTO102
+            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO103 : setting = OPUS.Main.RecordSettings.ISOrthoRefundRateORTO103
             Case Else : Return 0
         End Select
-        Return CInt(Val(CStr(New OPUS.Global.OpusSetting(False).GetSetting(9000, CByte(key), OPUS.Main.SettingType.Global_))))
+        Dim group As OPUS.General.GroupSetting = New OPUS.Global.OpusSetting(False).GetSettingGroup(5000)
+        If Not group.ContainsKey(CInt(setting)) Then Return 0
+        Return group(CInt(setting)).ValueToInt32()
     End Function
 
     ' The Icelandic coverages of a line (LoadForm's cboDekningIs): general dental care (0) and orthodontics (1), the two

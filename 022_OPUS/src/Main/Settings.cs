@@ -524,15 +524,16 @@ namespace OPUS.Main
         // 007's frmJrLinje (s8) shows the time tariff when setting 5000/16 is set: its competing copy reads that code by
         // number (CType(16, RecordSettings)) in the same place.
         TTE_TimeTakstEnabledSierra = ICD10Diag,
-        // new (s8): frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set, and
-        // modIslandsk.SetRefundRateOrthoIs reads the Icelandic orthodontic refund rate (percent) of each refund class from
-        // settings 9000/48-51; the first commit gives them no code: the next unused codes of group 9000 (OtherSettings
-        // ends at 46).
+        // new (s8): frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set; the first commit
+        // gives it no code: the next unused code of group 9000 (OtherSettings ends at 46).
         JRE_UseRsHighRefPriceEnabled = 47,
-        IsOrthoRefundRateORTO11 = 48,
-        IsOrthoRefundRateORTO101 = 49,
-        IsOrthoRefundRateORTO102 = 50,
-        IsOrthoRefundRateORTO103 = 51
+        // The Icelandic orthodontic refund rates per class (ORTO11, ORTO101-103), which no file gives, read in the record
+        // settings beside the Icelandic ISSjukraName/ISSjukraPass: unused numbers (the same members and numbers as issue 37's
+        // Journal work gives them, s8).
+        ISOrthoRefundRateORTO11 = 905,
+        ISOrthoRefundRateORTO101 = 906,
+        ISOrthoRefundRateORTO102 = 907,
+        ISOrthoRefundRateORTO103 = 908
     }
 
     /// <summary>
