@@ -1,8 +1,9 @@
-' Left out: members moved unchanged out of Reseptutskrift.frm.2.vb and Reseptutskrift.frm.vb; they wait for the printing in RALLAVIK/Original/Reseptutskrift.vb (LagResept, LagMiniResept, left out: rpt* reports, issue 15) and for what stands nowhere (IsMedChosen, the frmPriority window).
-' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: Print: BC30451 'IsMedChosen' is not declared; cmdPriority_Click: BC30002 Type 'frmPriority' is not defined; cmdPrint_Click: BC30455 Argument not specified for parameter 'FileNumber' of 'Public Sub Print(FileNumber As Integer, ParamArray Output As Object())'.
-' Re-checked s8: RALLAVIK/Original/Reseptutskrift.vb joins under OPUS.Original once its fields (the root pieces declare them under
-' OPUS names) are dropped and its RallavikCountry read as OpusCountry; LagResept then needs SetupPrescription (the
-' prescription's medicines into the Swedish and Finnish reports), which stands nowhere, as IsMedChosen and frmPriority do.
+' Left out: Print and cmdPrint_Click, moved unchanged out of Reseptutskrift.frm.2.vb; they wait for the printing in
+' RALLAVIK/Original/Reseptutskrift.vb (LagResept, LagMiniResept) and IsMedChosen. Re-checked s8: that copy joins under
+' OPUS.Original once its fields (the root pieces declare them under OPUS names) are dropped and its RallavikCountry read as
+' OpusCountry; LagResept then needs SetupPrescription (the prescription's medicines into the Swedish and the Finnish SV1
+' reports, whose fields no caller fills), which stands nowhere, as IsMedChosen does. cmdPriority_Click is back (s8:
+' frmPriority written).
 Imports Opus.DataAdapter
 Imports OPUS.UI
 Imports OPUS.UI.General
@@ -121,98 +122,6 @@ Partial Friend Class Reseptutskrift
 
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
         Print()
-    End Sub
-
-    Private Sub cmdPriority_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPriority.Click
-        Try
-            If _opusDbCountry = OPUS.Main.OpusCountry.Norway Then
-                ' And evaluates both sides, so OkToLeave runs even when the list has fewer than
-                ' two items. Reordering needs at least two.
-                If lstReceipt.Items.Count > 1 And OkToLeave(True) = True Then
-
-                    'selected list id
-                    Dim selectedItem = CType(cboPrescriptionLists.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem)
-                    Dim listID As Integer = selectedItem.ItemData
-
-                    ' A list ID of 0 or less is the special-receipts header, not a stored list, so
-                    ' there is nothing to reorder.
-                    If listID <= 0 Then Exit Sub
-
-                    'selected receipt id
-                    Dim receiptIdCurrent As Integer = -1
-                    Dim item = CType(lstReceipt.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem)
-                    If Not item Is Nothing Then receiptIdCurrent = item.ItemData
-
-                    'formet
-                    Dim f As New frmPriority
-                    f.intPrioType = 1
-                    f.lblName.Text = UpgradeSupport.LoadResString(3911)
-                    f.prescriptionListID = listID
-
-                    Dim res = f.ShowDialog(Me)
-                    If res = System.Windows.Forms.DialogResult.OK Then
-                        FillCombo()
-                        System.Windows.Forms.Application.DoEvents()
-                    End If
-
-                    ' After a reorder the indexes can shift, so the previous receipt is reselected
-                    ' by its ID.
-                    If receiptIdCurrent > 0 Then
-                        For Each item In lstReceipt.Items
-                            Dim thisId = item.ItemData
-                            If thisId = receiptIdCurrent Then
-                                lstReceipt.SelectedItem = item
-                                Exit For
-                            End If
-                        Next
-                    End If
-                End If
-            Else 'Sweden
-                If cboReceipt.Items.Count > 1 And OkToLeave(True) = True Then
-
-                    'selected list id
-                    Dim selectedItem = CType(cboPrescriptionLists.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem)
-                    Dim listId As Integer = selectedItem.ItemData
-
-                    If listId <= 0 Then Exit Sub
-
-                    'selected receipt id
-                    Dim itemIndex As Short = CShort(cboReceipt.SelectedIndex)
-                    Dim receiptIDcurrent As Integer
-                    If itemIndex >= 0 Then
-                        receiptIDcurrent = Microsoft.VisualBasic.Compatibility.VB6.Support.GetItemData(cboReceipt, itemIndex)
-                    End If
-
-                    'the form
-                    Dim f As New frmPriority
-                    f.intPrioType = 1
-                    f.lblName.Text = UpgradeSupport.LoadResString(3911)
-                    f.prescriptionListID = listId
-
-                    Dim res = f.ShowDialog()
-                    Refresh()
-                    If (res = System.Windows.Forms.DialogResult.OK) Then
-                        'just refill the combo 
-                        FillCombo()
-                        System.Windows.Forms.Application.DoEvents()
-                    End If
-
-                    'set the original selected item
-                    If itemIndex >= 0 Then
-                        Dim i As Short = 0
-                        For i = 0 To cboReceipt.Items.Count - 1
-                            If Microsoft.VisualBasic.Compatibility.VB6.Support.GetItemData(cboReceipt, i) = receiptIDcurrent Then
-                                cboReceipt.SelectedIndex = i
-                                Exit For
-                            End If
-                        Next i
-                    End If
-                End If
-            End If
-
-        Catch ex As Exception
-            ErrMod.VisErr(Me, ex, "Reseptutskrift.cmdPriority_Click")
-        End Try
     End Sub
 
 End Class

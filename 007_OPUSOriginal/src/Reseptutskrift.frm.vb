@@ -322,4 +322,96 @@ Partial Friend Class Reseptutskrift
         End Try
     End Sub
 
+    Private Sub cmdPriority_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPriority.Click
+        Try
+            If _opusDbCountry = OPUS.Main.OpusCountry.Norway Then
+                ' And evaluates both sides, so OkToLeave runs even when the list has fewer than
+                ' two items. Reordering needs at least two.
+                If lstReceipt.Items.Count > 1 And OkToLeave(True) = True Then
+
+                    'selected list id
+                    Dim selectedItem = CType(cboPrescriptionLists.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem)
+                    Dim listID As Integer = selectedItem.ItemData
+
+                    ' A list ID of 0 or less is the special-receipts header, not a stored list, so
+                    ' there is nothing to reorder.
+                    If listID <= 0 Then Exit Sub
+
+                    'selected receipt id
+                    Dim receiptIdCurrent As Integer = -1
+                    Dim item = CType(lstReceipt.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem)
+                    If Not item Is Nothing Then receiptIdCurrent = item.ItemData
+
+                    'formet
+                    Dim f As New frmPriority
+                    f.intPrioType = 1
+                    f.lblName.Text = UpgradeSupport.LoadResString(3911)
+                    f.prescriptionListID = listID
+
+                    Dim res = f.ShowDialog(Me)
+                    If res = System.Windows.Forms.DialogResult.OK Then
+                        FillCombo()
+                        System.Windows.Forms.Application.DoEvents()
+                    End If
+
+                    ' After a reorder the indexes can shift, so the previous receipt is reselected
+                    ' by its ID.
+                    If receiptIdCurrent > 0 Then
+                        For Each item In lstReceipt.Items
+                            Dim thisId = item.ItemData
+                            If thisId = receiptIdCurrent Then
+                                lstReceipt.SelectedItem = item
+                                Exit For
+                            End If
+                        Next
+                    End If
+                End If
+            Else 'Sweden
+                If cboReceipt.Items.Count > 1 And OkToLeave(True) = True Then
+
+                    'selected list id
+                    Dim selectedItem = CType(cboPrescriptionLists.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem)
+                    Dim listId As Integer = selectedItem.ItemData
+
+                    If listId <= 0 Then Exit Sub
+
+                    'selected receipt id
+                    Dim itemIndex As Short = CShort(cboReceipt.SelectedIndex)
+                    Dim receiptIDcurrent As Integer
+                    If itemIndex >= 0 Then
+                        receiptIDcurrent = Microsoft.VisualBasic.Compatibility.VB6.Support.GetItemData(cboReceipt, itemIndex)
+                    End If
+
+                    'the form
+                    Dim f As New frmPriority
+                    f.intPrioType = 1
+                    f.lblName.Text = UpgradeSupport.LoadResString(3911)
+                    f.prescriptionListID = listId
+
+                    Dim res = f.ShowDialog()
+                    Refresh()
+                    If (res = System.Windows.Forms.DialogResult.OK) Then
+                        'just refill the combo 
+                        FillCombo()
+                        System.Windows.Forms.Application.DoEvents()
+                    End If
+
+                    'set the original selected item
+                    If itemIndex >= 0 Then
+                        Dim i As Short = 0
+                        For i = 0 To cboReceipt.Items.Count - 1
+                            If Microsoft.VisualBasic.Compatibility.VB6.Support.GetItemData(cboReceipt, i) = receiptIDcurrent Then
+                                cboReceipt.SelectedIndex = i
+                                Exit For
+                            End If
+                        Next i
+                    End If
+                End If
+            End If
+
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "Reseptutskrift.cmdPriority_Click")
+        End Try
+    End Sub
+
 End Class 'class form
