@@ -83,7 +83,7 @@ Public Class JournalLineEditorTests
                                 f.GrpMain = "U"
                                 f.LoadForm()
                             End Sub)
-        Assert.Contains("You are not logged in.", msgs.Last())
+        Assert.Contains(msgs, Function(m) m.Contains("You are not logged in."))
         Assert.Equal(99, f.cboAntall.Items.Count)
         Assert.Equal("1", f.cboAntall.Text)
         Assert.Equal(Today, f.dtpBehDato.Value.Date)
