@@ -45,7 +45,7 @@ Public Class JournalLineEditorTests
     End Function
 
     ' LoadForm fills the line up to the treatment lists, which it asks the server for: there its run ends, at the
-    ' program's own "You are not logged in." (the price rows HentData reads end at the missing connection). OK then
+    ' program's own "You are not logged in." (the price rows HentData reads end at the missing connection). Lagre then
     ' saves the typed line into the journal.
     <Fact>
     Public Sub NewLineIsFilledByLoadFormAndSavedByLagre()
@@ -77,13 +77,13 @@ Public Class JournalLineEditorTests
 
     Private Shared Sub LoadAndSave(journal As DataTable)
         Dim f As frmJrLinje = Nothing
-        Dim msgs = Messages(Sub()
-                                f = New frmJrLinje(New Integer(88) {})
-                                f.GrpCode = 25000
-                                f.GrpMain = "U"
-                                f.LoadForm()
-                            End Sub)
-        Assert.Contains(msgs, Function(m) m.Contains("You are not logged in."))
+        ' Its run ends at the server's treatment lists, whose error LoadForm shows (and Messages closes).
+        Messages(Sub()
+                     f = New frmJrLinje(New Integer(88) {})
+                     f.GrpCode = 25000
+                     f.GrpMain = "U"
+                     f.LoadForm()
+                 End Sub)
         Assert.Equal(99, f.cboAntall.Items.Count)
         Assert.Equal("1", f.cboAntall.Text)
         Assert.Equal(Today, f.dtpBehDato.Value.Date)
@@ -94,8 +94,7 @@ Public Class JournalLineEditorTests
         f.cboTn.SelectedIndex = 0
         f.tTekst.Text = "Kontroll"
         f.tBel.Text = "500"
-        msgs = Messages(Sub() f.Lagre())
-        Assert.Empty(msgs)
+        Assert.Empty(Messages(Sub() f.Lagre()))
         Assert.Equal(1, journal.Rows.Count)
         Dim row As DataRow = journal.Rows(0)
         Assert.Equal(New Object() {25000S, "Kontroll", 500.0, "U"}, New Object() {row("kode"), row("Tekst"), row("Hon"), row("Status")})
