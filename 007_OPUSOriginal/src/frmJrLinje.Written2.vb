@@ -12,35 +12,17 @@ Partial Public Class frmJrLinje
         Lagre()
     End Sub
 
-    ' The treatment date and time pickers of a U/P line (LoadForm), as frmNoEndreRefusjon (a copy of this editor) shows
-    ' them: the date within the tariff year of the line's insurance system, the time list of that day.
+    ' The treatment date and time pickers of a U/P line (LoadForm: "own lists of start and stop times for registering the
+    ' working time when the treatment is saved"), shown as frmNoEndreRefusjon (a copy of this editor) shows them: today's
+    ' date and the time list of now, in five-minute steps (FillcboTime). That copy edits a saved Norwegian row and keeps
+    ' the date within its tariff year; a new line has no row yet, and its insurance system follows the date chosen
+    ' (dtpBehDato_ValueChanged).
     Private Sub VisRegBehTid()
-        dtpBehDato.MinDate = New Date(1994, 1, 1)
-        dtpBehDato.MaxDate = New Date(2050, 12, 31, 23, 59, 59)
         dtpBehDato.Value = Today
-        Dim dtAktTidspunkt As Date = Now
-        Dim iAktAr As Integer = Norsk.GetNOInsuranceListYear(InsuranceSystem)
-        dtpBehDato.Value = New Date(iAktAr, 1, 1)
-        dtpBehDato.MinDate = New Date(iAktAr, 1, 1)
-        dtpBehDato.MaxDate = New Date(iAktAr, 12, 31, 23, 59, 59)
-        If dtpBehDato.MaxDate.Year < Today.Year Then
-            dtpBehDato.Value = New Date(iAktAr, 12, 31)
-            dtAktTidspunkt = New Date(iAktAr, 12, 31, 23, 59, 59)
-        ElseIf dtpBehDato.MaxDate.Year = Today.Year Then
-            dtpBehDato.Value = Today
-            dtpBehDato.MaxDate = Today
-            dtAktTidspunkt = Now
-        End If
-        If IsDate(MainOpus.objJr.rs.Fields("BehDato").Value) Then
-            If CDate(MainOpus.objJr.rs.Fields("BehDato").Value).Year = dtpBehDato.MaxDate.Year Then
-                dtpBehDato.Value = CDate(CDate(MainOpus.objJr.rs.Fields("BehDato").Value).ToShortDateString)
-                dtAktTidspunkt = CDate(MainOpus.objJr.rs.Fields("BehDato").Value)
-            End If
-        End If
         dtpBehDato.Visible = True
         cboBehTime.Visible = True
         cmdFinnBehTid.Visible = True
-        Call FillcboTime(cboBehTime, 5, dtAktTidspunkt)
+        Call FillcboTime(cboBehTime, 5, Now)
     End Sub
 
     ' LoadForm selects the patient's Icelandic patient class (SikringsType1) among the classes FillcboIsRef put in cboRefIs.
@@ -53,9 +35,9 @@ Partial Public Class frmJrLinje
         Next
     End Sub
 
-    ' SaveData (Norway): the public refund of the line, as frmNoEndreRefusjon.LagreNorsk08 writes it from the same controls
-    ' (coverage, tariff number, price level, minutes, refund group, free-card/direct debit, surcharge); the amounts follow
-    ' the amount-only-once rule of the other languages' branches (tooth item i).
+    ' SaveData (Norway): the public refund of the line, as frmNoEndreRefusjon.LagreNorsk/LagreNorsk08 write it from the same
+    ' controls (coverage, tariff number, price level, minutes, technician amount, refund group, free-card/direct debit,
+    ' surcharge); the amounts follow the amount-only-once rule of the other languages' branches (tooth item i).
     Private Sub LagreNorsk(ByVal i As Short)
         Dim rs As ADODB.Recordset = MainOpus.objJr.rs
         If cboDekning.SelectedIndex > 0 Then
@@ -83,6 +65,10 @@ Partial Public Class frmJrLinje
             Else
                 rs.Fields("TidsDebTid").Value = DBNull.Value
             End If
+            ' A technician amount typed replaces RefHon (0 stores none).
+            If txtTandTeknik.Visible AndAlso Trim(txtTandTeknik.Text) <> "" Then
+                rs.Fields("RefHon").Value = IIf(CDbl(Trim(txtTandTeknik.Text)) <> 0, CDbl(Trim(txtTandTeknik.Text)), DBNull.Value)
+            End If
             If cboAntall.Text <> "" And IsNumeric(cboAntall.Text) Then rs.Fields("CodeX").Value = cboAntall.Text
             rs.Fields("Fordeling").Value = VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
             Select Case VB6.GetItemData(cboDekning, cboDekning.SelectedIndex)
@@ -91,7 +77,10 @@ Partial Public Class frmJrLinje
                 Case Else
                     rs.Fields("Refusjon").Value = VB6.GetItemData(cboRef, cboRef.SelectedIndex)
             End Select
-            If chkFrikort.CheckState = CheckState.Checked Then
+            ' Free-card debit "F" only for the coverages that allow it (frmNoEndreRefusjon: 1 and 9-12 under IS2007, 11, 12
+            ' and 18 from 2008), before direct debit "D".
+            Dim frikortCoverages() As Integer = IIf(InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2007, New Integer() {1, 9, 10, 11, 12}, New Integer() {11, 12, 18})
+            If chkFrikort.CheckState = CheckState.Checked AndAlso Array.IndexOf(frikortCoverages, CInt(VB6.GetItemData(cboDekning, cboDekning.SelectedIndex))) >= 0 Then
                 rs.Fields("Debitering").Value = "F"
             ElseIf chkDirekte.CheckState = CheckState.Checked Then
                 rs.Fields("Debitering").Value = "D"
@@ -126,18 +115,16 @@ Partial Public Class frmJrLinje
         End If
     End Sub
 
-    ' SaveData (Finland): the Kela refund SettFiPriser put in txtDKSFU goes to FKHon (amount-only-once rule), with the
-    ' line's Kela insurance code (TakstIDRef), the chosen Kela insurance type (Fordeling, the optFiKela choice SettFiPriser
-    ' reads) and the opening-hours charge (AdditionalCharge, JOURNAL1.AdditionalCharge) when its frame is shown.
+    ' SaveData (Finland): the Kela refund SettFiPriser put in txtDKSFU goes to FKHon (amount-only-once rule) with the Kela
+    ' insurance type it priced by (Fordeling: the checked optFiKela, else the patient's, as SettFiPriser chooses; the journal
+    ' shows 0/1 as private, 2 as insured, 3 as veteran). The Kela code and the opening-hours charge SaveData writes itself.
     Private Sub LagreFinsk(ByVal i As Short)
         Dim rs As ADODB.Recordset = MainOpus.objJr.rs
-        If txtIncuranceCode.Text <> "" Then rs.Fields("TakstIDRef").Value = txtIncuranceCode.Text
-        For n As Short = 0 To 3
-            If optFiKela(n).Checked Then rs.Fields("Fordeling").Value = CStr(n)
+        Dim kelaType As Integer = UpgradeSupport.objPas.SikringsType1
+        For n As Short = 3 To 0 Step -1
+            If optFiKela(n).Checked Then kelaType = n
         Next
-        If fraOpeningHours.Visible AndAlso cboOpeningHours.SelectedIndex <> -1 Then
-            rs.Fields("AdditionalCharge").Value = CStr(VB6.GetItemData(cboOpeningHours, cboOpeningHours.SelectedIndex))
-        End If
+        rs.Fields("Fordeling").Value = CStr(kelaType)
         If chkAmountOnlyOnce.CheckState = CheckState.Checked And i = 0 Or chkAmountOnlyOnce.CheckState = CheckState.Unchecked Then
             rs.Fields("FKHon").Value = IIf(IsNumeric(txtDKSFU.Text), Val(txtDKSFU.Text), DBNull.Value)
         End If

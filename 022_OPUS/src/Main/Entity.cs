@@ -815,6 +815,14 @@ namespace OPUS.Main
         // 055's frmBookingDuration ties its buttons to no entity (None) and frmTreatment its price buttons to the tariff,
         // the price entity.
         EntityUndefined = None,
-        Tariff = Price
+        Tariff = Price,
+        // 007's frmEndreJrBel (s8) asks the same two rights of the row's amount and price list under these names.
+        SeTVR2008Settings = Journal_Price,
+        SeTVR2008SelectFee = Journal_PriceList,
+        // 007's frm_FlyttHenvisning (s8) shows the patient's conversation, procedure and examination rows (status PSD, PSP,
+        // PSU) only with read access to these; no seed or upgrade step registers them: new (numbers well clear of the last).
+        PasientSamtale = 1511,
+        PasientProsedyre = 1512,
+        PasientUndersokelse = 1513
     }
 }

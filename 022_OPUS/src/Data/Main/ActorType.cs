@@ -80,6 +80,13 @@ namespace OPUS.Data.Main
         Speciality = SpecialistCustomer,
         DentalHygienist = DentalHygienistCustomer,
         // 007's rptFiKelaSV3SHM prints the active customer's name when it is a MainActor, the person actor a patient is (new).
-        MainActor = Patient
+        MainActor = Patient,
+        // 007's HenvNy (s8) searches a referral's receiver among doctors, clinical departments and other professionals;
+        // no value in the first commit: new, the next unused numbers.
+        Lege = 61,
+        Klinisk_avdeling = 62,
+        Fagperson = 63,
+        // 007's frmTrygdRef (s8) searches the insurance office among every actor (patients and suppliers): Any.
+        PatientPatientAndSupplier = Any
     }
 }
