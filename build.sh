@@ -18,7 +18,11 @@ for dll in tests/*/bin/$CONFIG/net48/*.Tests.dll; do
   [ -f "$dll" ] || continue
   name=$(basename "$dll" .dll)
   echo "== $name"
-  xvfb-run -a mono "$XUNIT" "$dll" -noshadow -parallel none -nologo -xml "TestResults/$name.xml" || status=1
+  # Mono now and then hangs unloading the test AppDomain after the last test: such a run is stopped and run once more.
+  run() { xvfb-run -a timeout -k 10 300 mono "$XUNIT" "$dll" -noshadow -parallel none -nologo -xml "TestResults/$name.xml"; }
+  run; rc=$?
+  if [ $rc -eq 124 ] || [ $rc -eq 137 ]; then echo "== $name hung after its tests: run again"; run; rc=$?; fi
+  [ $rc -eq 0 ] || status=1
 done
 # net8 test projects (modern .NET parts) run with the SDK's own runner.
 for proj in tests/*/*.Net8.Tests.csproj; do
