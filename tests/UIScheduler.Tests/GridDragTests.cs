@@ -18,7 +18,8 @@ namespace UIScheduler.Tests
         }
 
         // A booking dragged in the grid (OnDragOver) goes to the column and five-minute row under the pointer, and its
-        // periods go along with their gaps.
+        // periods go along with their gaps; dropped (OnDragDrop), it is handed to the book (TimeSlotDragCompleted) as a
+        // move onto the new day and chair, which the book then saves (CompleteMovement, MoveBookingTests).
         [Fact]
         public void ADraggedBookingMovesToTheCellUnderThePointerWithItsPeriods()
         {
@@ -49,6 +50,7 @@ namespace UIScheduler.Tests
             Cell cell = (Cell)typeof(OpusAppGrid).GetMethod("GetCellFromCordinats", Any).Invoke(grid, new object[] { target.X, target.Y, false });
             Point screen = grid.PointToScreen(target);
             var drag = new DragEventArgs(new DataObject(booking), 0, screen.X, screen.Y, DragDropEffects.Move, DragDropEffects.None);
+            typeof(OpusAppGrid).GetMethod("OnDragEnter", Any).Invoke(grid, new object[] { drag });
             typeof(OpusAppGrid).GetMethod("OnDragOver", Any).Invoke(grid, new object[] { drag });
 
             Assert.Equal(DragDropEffects.Move, drag.Effect);
@@ -57,6 +59,15 @@ namespace UIScheduler.Tests
             Assert.Equal(30, booking.Duration);
             Assert.Equal(new[] { cell.FiveMinRow * 5, cell.FiveMinRow * 5 + 20 }, booking.Periods.Cast<Period>().Select(p => Get(p, "RowStart")));
             Assert.Equal(new[] { 20, 10 }, booking.Periods.Cast<Period>().Select(p => p.Duration));
+
+            OpusAppDropEventArgs dropped = null;
+            grid.TimeSlotDragCompleted += (s, e) => dropped = e;
+            typeof(OpusAppGrid).GetMethod("OnDragDrop", Any).Invoke(grid, new object[] { drag });
+            Assert.NotNull(dropped);
+            Assert.Equal(DragDropEffects.Move, dropped.DragDropEffects);
+            Assert.Same(booking, dropped.DroppedTimeSlot);
+            Assert.Equal(day.AddDays(1), dropped.DroppedTimeSlot.Date.Date);
+            Assert.Same(chair, dropped.DroppedTimeSlot.Resource);
         }
     }
 }
