@@ -1095,5 +1095,16 @@ namespace OPUS.UI.Scheduler
             _appGrid.UnSelectBooking();
             _appGrid.ResetBlocking();
         }
+
+        /// <summary>
+        /// Opens the planner dialog and reloads the planners
+        /// </summary>
+        public void ButtonPlanner_Click(object sender, EventArgs e)
+        {
+            this._objUI.OpenPlannerDialog();
+            // Planners are reloaded after the dialog because it may have added, renamed or removed
+            // planners.
+            IniPlanners();
+        }
     }
 }

@@ -526,5 +526,37 @@ namespace OPUS.UI.Scheduler
             }
 
         }
+
+        private void opusGlobal_RefreshSchedulerForms(object sender, EventArgs e)
+        {
+            try
+            {
+                // The planner list is reloaded only when the planner form raised the refresh.
+                if (sender is OPUS.UI.Main.frmPlanner)
+                {
+                    IniPlanners();
+                }
+                if (frmScheduler.toolStripButtonSchema.Checked)
+                {
+                    frmScheduler.toolStripButtonSchema.PerformClick();
+                }
+                // Permissions are set before the menus are rebuilt, because preblock items of type
+                // 7 read hasPermissionToEditPreblock.
+                SetPermissions(OpusGlobal.Instance());
+                // Settings and both model sets are reloaded before the menus are rebuilt, because
+                // the menus read settings 8003 and 8005 and the model tables.
+                _objUI.GetSchedulerSettings();
+                _objUI.GetBookingModelDynamic();
+                _objUI.GetPreblockModelDynamic();
+                IniInsertMenu();
+                this.IniInsertMenuPreblock();
+                frmScheduler.CheckSMSState();
+                RefreshForm(sender, e);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

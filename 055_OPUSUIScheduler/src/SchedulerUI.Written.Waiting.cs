@@ -12,15 +12,9 @@ namespace OPUS.UI.Scheduler
         private void WireFormWaiting()
         {
             frmScheduler f = frmScheduler;
-            f.ButtonPlanner_Click += ButtonPlanner_Click;
             f.EditPreDef += EditPreDef_Click;
             f.PrintAbsentee += PrintAbsentee;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
-            OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
-            frmScheduler.Closed += delegate
-            {
-                OpusGlobal.Instance().RefreshSchedulerForms -= opusGlobal_RefreshSchedulerForms;
-            };
         }
     }
 }

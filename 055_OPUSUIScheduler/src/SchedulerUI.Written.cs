@@ -195,11 +195,14 @@ namespace OPUS.UI.Scheduler
             f.SendSMS += mnuSendSMS_Click;
             f.ActivatePatient += ActivatePatient;
             f.RepeatWeek += cmdRepeatWeek;
+            f.ButtonPlanner_Click += ButtonPlanner_Click;
             _objUI.FindBooking += FindBooking;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;
+            OpusGlobal.Instance().RefreshSchedulerForms += opusGlobal_RefreshSchedulerForms;
             frmScheduler.Closed += delegate
             {
+                OpusGlobal.Instance().RefreshSchedulerForms -= opusGlobal_RefreshSchedulerForms;
                 _objUI.FindBooking -= FindBooking;
                 OpusGlobal.Instance().ActiveEmployeeChanged -= EmployeeChanged;
                 OpusGlobal.Instance().ActiveCustomerChanged -= ActorChanged;

@@ -3,7 +3,6 @@
 //   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found (are you missing a using directive or an assembly reference?)
 //   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found (are you missing a using directive or an assembly reference?)
 //   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found (are you missing a using directive or an assembly reference?)
-//   public void OpenPlannerDialog()  --  CS0246: The type or namespace name 'frmPlanner' could not be found (are you missing a using directive or an assembly reference?)
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -49,14 +48,6 @@ namespace OPUS.UI.Scheduler
         public Form GetChildAllowanceReport()
         {
             return new frmChildAllowanceReport();
-        }
-
-        public void OpenPlannerDialog()
-        {
-            var f = new frmPlanner(plannerID);
-            f.ShowDialog();
-            // The planner ID is taken from the dialog whatever button closed it.
-            plannerID = f.PlannerID;
         }
     }
 }

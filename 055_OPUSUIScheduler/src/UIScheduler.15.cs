@@ -18,6 +18,7 @@ using OPUS.UI;
 // stands nowhere: using OPUS.UI.Forms;
 using OPUS.UI.General;
 using AuditTable = OPUS.Main.AuditTable;
+using frmPlanner = OPUS.UI.Main.frmPlanner; // the planner dialog, in the namespace SchedulerUI names it under
 
 namespace OPUS.UI.Scheduler
 {
@@ -888,6 +889,14 @@ namespace OPUS.UI.Scheduler
         public void OpenTreatment(Treatment treatment)
         {
             new TreatmentUI(this, treatment).DisplayDialog();
+        }
+
+        public void OpenPlannerDialog()
+        {
+            var f = new frmPlanner(plannerID);
+            f.ShowDialog();
+            // The planner ID is taken from the dialog whatever button closed it.
+            plannerID = f.PlannerID;
         }
     }
 
