@@ -60,6 +60,18 @@ namespace OPUS.UI.Main
             lstGroups.DisplayMember = "DisplayedName";
         }
 
+        // The form 055's frmAppointmentStatistics and 056's frmArchiveList call for a selection of groups without an actor:
+        // every group of the set (GetActorGroups of no actor), ticked where the caller's list holds it; on OK the lists
+        // hand back the groups ticked that were not in it and the ids of those in it that were unticked.
+        public frmActorGroup(ref List<CboItemOpus> itemsToAdd, ref List<int> itemsToRemove)
+            : this(OPUS.Global.OpusGlobal.Instance().MainWebService.GetActorGroups(0), ref itemsToAdd, ref itemsToRemove)
+        {
+            foreach (CboItemOpus given in itemsToAdd)
+                _linked.Add(given.ID);
+            for (int i = 0; i < lstGroups.Items.Count; i++)
+                lstGroups.SetItemChecked(i, _linked.Contains(((CboItemOpus)lstGroups.Items[i]).ID));
+        }
+
         private void cmdOk_Click(object sender, EventArgs e)
         {
             _itemsToAdd.Clear();

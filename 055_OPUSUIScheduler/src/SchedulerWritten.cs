@@ -252,3 +252,14 @@ namespace OPUS.UI.Scheduler
         Employee
     }
 }
+
+namespace OPUS.UI.Scheduler
+{
+    // The report text types (rptTekster.Type) frmAppointments reads for its appointment cards: the card texts its sibling
+    // frmBooking reads for the same card (type 101), for one booking and for the patient's list of bookings alike.
+    public enum eReportTextType
+    {
+        MiniAppmt = 101,
+        MiniAppmt_RRR = MiniAppmt
+    }
+}

@@ -646,5 +646,92 @@ namespace OPUS.UI.Scheduler
 
         #endregion
 
+
+        private void cmdAddPatientGroup_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                // Customers with the patient categories licence get the newer category dialog;
+                // everyone else gets frmActorGroup.
+                if (_opusGlobal.HasPatientCategoriesLicence() == true)
+                    ManageCategoriesNew();
+                else
+                {
+                    ManageCategories();
+                }
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
+
+        private void ManageCategories()
+        {
+            try
+            {
+                List<CboItemOpus> allSelectedCategories = new List<CboItemOpus>();
+                List<int> selectedCategoriesIds = new List<int>();
+                if (lstPatientGroup.Items.Count!=0)
+                {
+                    foreach (CboItemOpus cboItem in lstPatientGroup.Items)
+                    {
+                        allSelectedCategories.Add(cboItem);
+                    }
+                }
+                // Both lists are passed by ref. The dialog fills allSelectedCategories with the
+                // groups to show and selectedCategoriesIds with the IDs to remove.
+                frmActorGroup fActorGroup = new frmActorGroup(ref allSelectedCategories,ref selectedCategoriesIds);
+
+                if (fActorGroup.ShowDialog() == DialogResult.OK)
+                {
+                    // Additions run before removals, so a group that appears in both lists ends up
+                    // removed.
+                    foreach (CboItemOpus aSlCategory in allSelectedCategories)
+                    {
+                        bool isAlreadyInDg = false;
+                        foreach (CboItemOpus cboItem in lstPatientGroup.Items)
+                        {
+                            if (cboItem.ID == aSlCategory.ID)
+                            {
+                                isAlreadyInDg = true;
+                                break;
+                            }
+                        }
+                        if (!isAlreadyInDg)
+                        {
+                            lstPatientGroup.Items.Add(aSlCategory);
+                        }
+                    }
+
+                    foreach (int aSlCategory in selectedCategoriesIds)
+                    {
+                        CboItemOpus cboIndexesToBeRemoved = null;
+                        foreach (CboItemOpus cboItem in lstPatientGroup.Items)
+                        {
+                            if (cboItem.ID == aSlCategory)
+                            {
+                                cboIndexesToBeRemoved = cboItem;
+                                break;
+                            }
+                        }
+                        // Only the first item with a given ID is removed for each ID in the list.
+                        if (cboIndexesToBeRemoved != null)
+                        {
+                            int index = lstPatientGroup.Items.IndexOf(cboIndexesToBeRemoved);
+                            if (index != -1)
+                            {
+                                lstPatientGroup.Items.RemoveAt(index);
+                            }   
+                        }
+                    }
+                }
+                cmdDeletePatientGroup.Enabled = lstPatientGroup.Items.Count > 0;
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
     }
 }

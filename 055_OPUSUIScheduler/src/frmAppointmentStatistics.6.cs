@@ -686,6 +686,7 @@ namespace OPUS.UI.Scheduler
             this.cmdAddPatientGroup.TabIndex = 160;
             this.cmdAddPatientGroup.Text = "+";
             this.cmdAddPatientGroup.Visible = false;
+            this.cmdAddPatientGroup.Click += new System.EventHandler(this.cmdAddPatientGroup_Click);
             // 
             // lblPatientGroup
             // 

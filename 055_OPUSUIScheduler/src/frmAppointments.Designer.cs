@@ -83,6 +83,7 @@ namespace OPUS.UI.Scheduler
             this.ultraGrid1.AfterSelectChange += new Infragistics.Win.UltraWinGrid.AfterSelectChangeEventHandler(this.ultraGrid1_AfterSelectChange);
             this.ultraGrid1.MouseDoubleClick += new System.Windows.Forms.MouseEventHandler(this.ultraGrid1_MouseDoubleClick);
             this.ultraGrid1.Resize += new System.EventHandler(this.ultraGrid1_Resize);
+            this.ultraGrid1.MouseDown += new System.Windows.Forms.MouseEventHandler(this.ultraGrid1_MouseDown);
             // 
             // grpListType
             // 
@@ -162,6 +163,7 @@ namespace OPUS.UI.Scheduler
             this.cmdPrint.TabIndex = 238;
             this.cmdPrint.Text = "Print";
             this.cmdPrint.UseVisualStyleBackColor = false;
+            this.cmdPrint.Click += new System.EventHandler(this.cmdPrint_Click);
             // 
             // cmdSMS
             // 
@@ -271,6 +273,7 @@ namespace OPUS.UI.Scheduler
             this.cmdPatientPrintout.TabIndex = 248;
             this.cmdPatientPrintout.Text = "Patient printout";
             this.cmdPatientPrintout.UseVisualStyleBackColor = false;
+            this.cmdPatientPrintout.Click += new System.EventHandler(this.cmdPatientPrintout_Click);
             // 
             // cmdSettings
             // 

@@ -267,7 +267,11 @@ namespace OPUS.UI.General
 		// 055's UIScheduler prints a patient's appointments as a plain report (Default, the Standard profile) and the recall
 		// reminders on the recall card's profile, 7007 (Recall_7007).
 		Default = Standard,
-		Recall_7007 = RecallCard
+		Recall_7007 = RecallCard,
+		// 055's frmAppointments prints the appointment list as a plain report (A4_PORTRAIT) and the patient's appointment
+		// cards on the card's profile (A4_RECEIPT), as frmBooking and frmScheduler print the same card.
+		A4_PORTRAIT = Standard,
+		A4_RECEIPT = AppmtCard
 	}
 
 	/// <summary>

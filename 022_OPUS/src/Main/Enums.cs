@@ -342,7 +342,10 @@ namespace OPUS.Main
         // 007's frmEndreBeh (OPUS_Und, the teaching install) and frmMottaHenvisning (Tannlege, whose dentist button takes
         // the doctor wording, as Dentist gives 032's frmSearch): the same types under other names.
         OPUS_Und = DentEdu,
-        Tannlege = Dentist
+        Tannlege = Dentist,
+        // 055's frmAppointments reads the clinic's own card texts in the Danish installation of this type; its sibling
+        // frmBooking reads them for the Danish Opus installation: the Opus type.
+        Digitalrøntgen = Opus
     }
 
     [Serializable]

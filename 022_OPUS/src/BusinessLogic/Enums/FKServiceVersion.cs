@@ -76,6 +76,15 @@ namespace OPUS.BusinessLogic.Enums
         Version4_8 = VersionFKInterface2b_2,
         Version4_9 = VersionFKInterface2b_3,
         Version5_0 = VersionFKInterface2b_5,
-        Version6_0 = VersionFKInterface2b_8
+        Version6_0 = VersionFKInterface2b_8,
+        // 055's frmToday (the FK patient check of today's patients) names the versions by the web method each calls
+        // (v2_0 -> TandenCheckPatients_V2 ... v8_0 -> _V8), as Version1..Version7 above.
+        v2_0 = VersionFKInterface2ab_1,
+        v3_0 = VersionFKInterface2ab_2,
+        v4_0 = VersionFKInterface2b_1,
+        v5_0 = VersionFKInterface2b_2,
+        v6_0 = VersionFKInterface2b_3,
+        v7_0 = VersionFKInterface2b_5,
+        v8_0 = VersionFKInterface2b_8
     }
 }
