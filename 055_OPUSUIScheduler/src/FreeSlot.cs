@@ -35,6 +35,18 @@ namespace OPUS.UI.Scheduler
             _dayIndex = dayIndex;
         }
 
+        // UIScheduler's free-time and recall-desire conversions make their slots without a colour (the empty colour,
+        // as UIScheduler.3.2 gives its free slots).
+        public FreeSlot(int startHour, int startMinute, int duration)
+            : this(startHour, startMinute, duration, new Color())
+        {
+        }
+
+        public FreeSlot(int dayIndex, int startHour, int startMinute, int duration)
+            : this(dayIndex, startHour, startMinute, duration, new Color())
+        {
+        }
+
         /// <summary>
         /// zero based day index
         /// </summary>
