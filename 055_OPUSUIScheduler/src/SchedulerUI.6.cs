@@ -976,5 +976,13 @@ namespace OPUS.UI.Scheduler
 				return false;
 			}
 		}
+
+		private void PrintAbsentee(object sender, System.EventArgs e)
+		{
+			objUI.PrintAbsenteeLetter(_selectedTimeSlot.Date,_selectedTimeSlot.RespEmployeeID, ((Booking)_selectedTimeSlot).Patient.ActorID);
+			_selectedTimeSlot = null;
+			_appGrid.UnSelectBooking();
+			_appGrid.ResetBlocking();
+		}
 	}
 }

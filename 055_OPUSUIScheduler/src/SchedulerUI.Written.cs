@@ -196,6 +196,7 @@ namespace OPUS.UI.Scheduler
             f.ActivatePatient += ActivatePatient;
             f.RepeatWeek += cmdRepeatWeek;
             f.ButtonPlanner_Click += ButtonPlanner_Click;
+            f.PrintAbsentee += PrintAbsentee;
             _objUI.FindBooking += FindBooking;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;

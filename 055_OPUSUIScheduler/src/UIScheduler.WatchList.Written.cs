@@ -1,7 +1,10 @@
-// Written from its callers (frmWatchList.GetWaitingList and GetSelectedCustomers, SchedulerUI's waiting list): what they
-// use of UIScheduler and stood nowhere.
+// Written from its callers (frmWatchList.GetWaitingList, GetSelectedCustomers and cmdPrintAbsentee_Click, SchedulerUI's
+// waiting list and absentee menu): what they use of UIScheduler and stood nowhere.
 using System;
 using System.Data;
+using OPUS.Data.Main;
+using OPUS.Global;
+using OPUS.UI.General;
 
 namespace OPUS.UI.Scheduler
 {
@@ -46,6 +49,22 @@ namespace OPUS.UI.Scheduler
         {
             if (GhostListSelected != null)
                 GhostListSelected(sender, e);
+        }
+
+        // The standard absentee letter (rptAbsenteeLetter) to the patient: the patient's name and address, the missed
+        // appointment's time and provider, and the letter's heading and text from the report texts (the clinic's own
+        // where it uses them, as the recall reminder reads its texts). No report text type of the first commit is the
+        // absentee letter's: 461, the next after the recall reminder's 460.
+        private const int AbsenteeLetterTextType = 461;
+
+        public void PrintAbsenteeLetter(DateTime periodStart, int respEmployeeID, int customerID)
+        {
+            OpusGlobal og = OpusGlobal.Instance();
+            DataSet ds = og.MainWebService.GetPatientDynamicByID(PatientDataSelection.returnAddress | PatientDataSelection.returnGuardian, customerID);
+            DataSet texts = og.MainWebService.GetReportTexts(og.ActiveBusiness.UseCompanySpecificReportTexts ? og.ActiveBusiness.BLID : 0, AbsenteeLetterTextType);
+            ds.Merge(texts.Tables["rptTekster"]);
+            string provider = og.DSControlFiller.GetEmployeeDisplayedNameByEmployeeID(respEmployeeID);
+            PrintUI.PrintReport(new Reports.rptAbsenteeLetter(ds, provider, periodStart.ToShortDateString() + " " + periodStart.ToShortTimeString()), PrintType.Standard);
         }
     }
 }
