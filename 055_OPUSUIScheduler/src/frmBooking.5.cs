@@ -691,5 +691,18 @@ namespace OPUS.UI.Scheduler
         #endregion
         #endregion
         #endregion
+
+        public void PreDefBookingText(object sender, EventArgs e)
+        {
+            try
+            {
+                frmPreDefBookingText frm = new frmPreDefBookingText();
+                frm.ShowDialog(this);
+            }
+            catch (Exception Ex)
+            {
+                this.HandleError(Ex);
+            }
+        }
     }
 }

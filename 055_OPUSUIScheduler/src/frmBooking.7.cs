@@ -573,6 +573,7 @@ namespace OPUS.UI.Scheduler
             this.cmdAppText.TabIndex = 21;
             this.cmdAppText.Text = "Appmt. texts...";
             this.cmdAppText.UseVisualStyleBackColor = false;
+            this.cmdAppText.Click += new System.EventHandler(this.PreDefBookingText);
             // 
             // cmdCancelled
             // 

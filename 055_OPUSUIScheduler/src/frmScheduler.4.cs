@@ -439,6 +439,7 @@ namespace OPUS.UI.Scheduler
             this.mnuPatientArrived.ItemData = 0;
             this.mnuPatientArrived.Parent = null;
             this.mnuPatientArrived.Text = "Patient has arrived";
+            this.mnuPatientArrived.Click += new System.EventHandler(this.mnuPatientArrived_Click);
             // 
             // mnuPatientReadyThankYouForVisiting
             // 

@@ -6,8 +6,6 @@ namespace OPUS.UI.Scheduler
     {
         private void WaitingHandlers_frmScheduler_4_cs()
         {
-            // frmScheduler.4.cs line 442
-            this.mnuPatientArrived.Click += new System.EventHandler(this.mnuPatientArrived_Click);
             // frmScheduler.4.cs line 725
             this.btnPublishToWeb.Click += new System.EventHandler(this.btnPublishToWeb_Click);
         }

@@ -3,6 +3,7 @@ namespace OPUS.Data.Main
 {
     public enum MessageSubType
     {
-
+        // 055's frmScheduler: the patient of a booking has arrived (the Patient message); no value in the first commit: new.
+        PatientArrived = 1
     }
 }

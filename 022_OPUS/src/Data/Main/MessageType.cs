@@ -12,6 +12,9 @@ namespace OPUS.Data.Main
         // The names 032's Messenger reads: a text to another participant, joining and leaving.
         Text = SENDMESSAGE,
         Register = LOGON,
-        Quit = LOGOFF
+        Quit = LOGOFF,
+        // 055's frmScheduler (the booking menu's Patient arrived) tells the provider about a patient; no value in the first
+        // commit: new, the next number.
+        Patient = 7
     }
 }
