@@ -17,7 +17,7 @@ namespace OPUS.UI.Scheduler
     /// ScheduleController. Every handler branches on _mode, and on close Tag receives the value of
     /// the selected list item.
     /// </summary>
-    public class frmWaitingListCategories : frmBase
+    public partial class frmWaitingListCategories : frmBase
     {
         #region Methods ...
 

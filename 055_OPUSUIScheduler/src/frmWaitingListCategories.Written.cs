@@ -1,0 +1,13 @@
+// Written from its uses in frmWaitingListCategories.cs (it stands nowhere): the dialog's two modes, the book's waiting-list
+// categories (Scheduler) and the recall queue's categories (RecallQueue). No SQL stores them: new values.
+namespace OPUS.UI.Scheduler
+{
+    public partial class frmWaitingListCategories
+    {
+        public enum Mode
+        {
+            Scheduler = 1,
+            RecallQueue = 2
+        }
+    }
+}
