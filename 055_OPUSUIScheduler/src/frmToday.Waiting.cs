@@ -19,7 +19,7 @@ namespace OPUS.UI.Scheduler
 {
     internal partial class frmToday : frmBase
     {
-        // waits for: CS0117: 'FKServiceVersion' does not contain a definition for 'v2_0'
+        // waits for: CS1061: 'DentalWebService' does not contain a definition for 'TandenCheckPatients_V5' (it waits in 009's OPUS.WebService.Waits.cs)
         /// <summary>
         /// This runs on a worker thread and passes the filtered DataSet to the service for the
         /// configured FK version. From v6 onwards the clinic number is also sent. A version not
