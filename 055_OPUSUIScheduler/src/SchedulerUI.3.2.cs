@@ -712,5 +712,15 @@ namespace OPUS.UI.Scheduler
                 }
             }
         }
+
+        /// <summary>
+        /// Changes view to "plannersetting"
+        /// </summary>
+        /// <param name="sender"></param>
+        /// <param name="e"></param>
+        private void cmdProviderSetting_Click(object sender, EventArgs e)
+        {
+            objUI.OpenPlannerEmployee(this.frmScheduler, OpusGlobal.Instance().ActiveEmployee.ActorID);
+        }
     }
 }

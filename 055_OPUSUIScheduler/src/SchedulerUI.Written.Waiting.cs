@@ -13,7 +13,6 @@ namespace OPUS.UI.Scheduler
         {
             frmScheduler f = frmScheduler;
             f.EditPreDef += EditPreDef_Click;
-            f.ProviderSetting_Click += cmdProviderSetting_Click;
         }
     }
 }

@@ -197,6 +197,7 @@ namespace OPUS.UI.Scheduler
             f.RepeatWeek += cmdRepeatWeek;
             f.ButtonPlanner_Click += ButtonPlanner_Click;
             f.PrintAbsentee += PrintAbsentee;
+            f.ProviderSetting_Click += cmdProviderSetting_Click;
             _objUI.FindBooking += FindBooking;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;

@@ -1,6 +1,5 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.15.cs; each member with its first error:
-//   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found (are you missing a using directive or an assembly reference?)
 //   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found (are you missing a using directive or an assembly reference?)
 //   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found (are you missing a using directive or an assembly reference?)
 using System;
@@ -28,18 +27,6 @@ namespace OPUS.UI.Scheduler
 {
     public partial class UIScheduler
     {
-
-
-
-        public void OpenPlannerEmployee(Form parentForm, int employeeID)
-        {
-            new frmPlannerEmployee(employeeID, this).ShowDialog(parentForm);
-            // The employee data is refreshed after the dialog closes, whatever result it returned.
-            var opus = OpusGlobal.Instance();
-            opus.RefreshActiveEmployee(this, employeeID);
-            opus.RefreshEmployees(this);
-        }
-
         public void OpenBookingModel(Form parentForm)
         {
             new frmBookingModel(this).ShowDialog(parentForm);

@@ -898,6 +898,18 @@ namespace OPUS.UI.Scheduler
             // The planner ID is taken from the dialog whatever button closed it.
             plannerID = f.PlannerID;
         }
+
+
+
+
+        public void OpenPlannerEmployee(Form parentForm, int employeeID)
+        {
+            new frmPlannerEmployee(employeeID, this).ShowDialog(parentForm);
+            // The employee data is refreshed after the dialog closes, whatever result it returned.
+            var opus = OpusGlobal.Instance();
+            opus.RefreshActiveEmployee(this, employeeID);
+            opus.RefreshEmployees(this);
+        }
     }
 
     #endregion

@@ -345,6 +345,7 @@ namespace OPUS.General
         case PlannerSettings.AutomaticallyUpdateSchedulerInterval:
           isValid = true;
           break;
+        case PlannerSettings.PlannerEmployeePrintingDate:
         case PlannerSettings.AutomaticAssignEmployeeResource:
         case PlannerSettings.CreateBookingOnEmployeeWithNextPartsId:
         case PlannerSettings.PlannerDoubleClickAppointment_JournalFields11:
