@@ -984,5 +984,12 @@ namespace OPUS.UI.Scheduler
 			_appGrid.UnSelectBooking();
 			_appGrid.ResetBlocking();
 		}
+
+		private void EditPreDef_Click(object sender, System.EventArgs e)
+		{
+			_objUI.OpenBookingModel(frmScheduler);
+			_objUI.GetBookingModelDynamic();
+			IniInsertMenu();
+		}
 	}
 }

@@ -126,8 +126,8 @@ namespace OPUS.UI.Scheduler
         }
 
         /// <summary>
-        /// Subscribes the handlers of the pieces to the form's events (one handler each, by name). The handlers that
-        /// wait, and the facade's and OpusGlobal's events, are subscribed in WireFormWaiting (SchedulerUI.Written.Waiting.cs).
+        /// Subscribes the handlers of the pieces to the form's events (one handler each, by name), and to the facade's and
+        /// OpusGlobal's events (unsubscribed when the form closes).
         /// </summary>
         private void WireForm()
         {
@@ -198,6 +198,7 @@ namespace OPUS.UI.Scheduler
             f.ButtonPlanner_Click += ButtonPlanner_Click;
             f.PrintAbsentee += PrintAbsentee;
             f.ProviderSetting_Click += cmdProviderSetting_Click;
+            f.EditPreDef += EditPreDef_Click;
             _objUI.FindBooking += FindBooking;
             OpusGlobal.Instance().ActiveEmployeeChanged += EmployeeChanged;
             OpusGlobal.Instance().ActiveCustomerChanged += ActorChanged;

@@ -1,6 +1,5 @@
 // Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
 // Moved unchanged from UIScheduler.15.cs; each member with its first error:
-//   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found (are you missing a using directive or an assembly reference?)
 //   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found (are you missing a using directive or an assembly reference?)
 using System;
 using System.Collections;
@@ -27,11 +26,6 @@ namespace OPUS.UI.Scheduler
 {
     public partial class UIScheduler
     {
-        public void OpenBookingModel(Form parentForm)
-        {
-            new frmBookingModel(this).ShowDialog(parentForm);
-        }
-
         public Form GetChildAllowanceReport()
         {
             return new frmChildAllowanceReport();

@@ -910,6 +910,11 @@ namespace OPUS.UI.Scheduler
             opus.RefreshActiveEmployee(this, employeeID);
             opus.RefreshEmployees(this);
         }
+
+        public void OpenBookingModel(Form parentForm)
+        {
+            new frmBookingModel(this).ShowDialog(parentForm);
+        }
     }
 
     #endregion
