@@ -1,4 +1,6 @@
-// Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
+// Left out: the recall search of another version (its time structures, namespace OPUS.ProdLogger...TimeStructures, with the
+// day's resource batches and patients, patient search strategies, referral validation and master-file services): none of it
+// stands in the first commit.
 // Moved unchanged from UIScheduler.10.cs; each member with its first error:
 //   public async Task<TimeSlots> RecallSearchFreeBlockAsync(ProgressBar progBar, Form parentFo  --  CS1729: 'TimeSlots' does not contain a constructor that takes 3 arguments
 using System;

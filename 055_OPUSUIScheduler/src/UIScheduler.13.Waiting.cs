@@ -1,4 +1,5 @@
-// Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
+// Left out: the recall batch booking of another version (a progress bar field progBar, the SMS API that hands DataSMS
+// objects, TaskEx): nothing in this version calls it.
 // Moved unchanged from UIScheduler.13.cs; each member with its first error:
 //   public async Task<TimeSlots> BookRecall(Form parentForm, DataView dvRecall, DateTime searc  --  CS0103: The name 'progBar' does not exist in the current context
 using System;

@@ -1,4 +1,5 @@
-// Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
+// Left out: the child allowance report of the Economic Timebook Statistics licence; its form frmChildAllowanceReport stands
+// nowhere and nothing tells what it sums (the clinic's ChildAllowance rate, the children's time).
 // Moved unchanged from UIScheduler.15.cs; each member with its first error:
 //   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found (are you missing a using directive or an assembly reference?)
 using System;

@@ -1,4 +1,5 @@
-// Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
+// Left out: the recall batch booking of another version (TaskEx, then its BookingPlanner and SchedulerConstants, which stand
+// nowhere): nothing in this version calls it.
 // Moved unchanged from UIScheduler.2.cs; each member with its first error:
 //   private async Task<TimeSlots> BookRecallAsync(Form parentForm, DateTime searchFromDate, Da  --  CS0103: The name 'TaskEx' does not exist in the current context
 using System;
