@@ -113,15 +113,4 @@ namespace OPUS.UI.Scheduler
 
         public enumOpusAppNavigate Navigate { get; set; }
     }
-
-    /// <summary>The booking found by a search.</summary>
-    public class OpusFindBookingEventArgs : EventArgs
-    {
-        public OpusFindBookingEventArgs(Booking booking)
-        {
-            Booking = booking;
-        }
-
-        public Booking Booking { get; set; }
-    }
 }

@@ -6,28 +6,28 @@ using System.Linq;
 using System.Security.Cryptography;
 using System.Windows.Forms;
 using OPUS.BusinessLogic;
-using OPUS.BusinessLogic.Scheduler;
+// stands nowhere: using OPUS.BusinessLogic.Scheduler;
 using OPUS.Data.Main;
-using OPUS.Data.Main.Print;
+// stands nowhere: using OPUS.Data.Main.Print;
 using OPUS.Data.Scheduler;
 using OPUS.DataAccess.Main;
 using OPUS.Global;
-using OPUS.Main.Print;
-using OPUS.Main.Print.ReportV2;
-using OPUS.Shared.UI;
-using OPUS.UI.Billing;
+// stands nowhere: using OPUS.Main.Print;
+// stands nowhere: using OPUS.Main.Print.ReportV2;
+// stands nowhere: using OPUS.Shared.UI;
+// stands nowhere: using OPUS.UI.Billing;
 using OPUS.UI.General;
-using OPUS.UI.General.PrintS;
+// stands nowhere: using OPUS.UI.General.PrintS;
 using OPUS.UI.Main;
-using OPUS.Utilities;
-using OPUS.Utilities.Debug;
+// stands nowhere: using OPUS.Utilities;
+// stands nowhere: using OPUS.Utilities.Debug;
 using Infragistics.Win;
-using OPUS.UI.Scheduler.Data;
-using Feature = OPUS.Global.Feature;
+// stands nowhere: using OPUS.UI.Scheduler.Data;
+// stands nowhere: using Feature = OPUS.Global.Feature;
 using Infragistics.Win.UltraWinEditors;
-using OPUS.UI.HelpDesk;
-using OPUS.Feature.Sms;
-using OPUS.UI.Scheduler.Sms;
+// stands nowhere: using OPUS.UI.HelpDesk;
+// stands nowhere: using OPUS.Feature.Sms;
+// stands nowhere: using OPUS.UI.Scheduler.Sms;
 
 namespace OPUS.UI.Scheduler
 {
@@ -36,8 +36,8 @@ namespace OPUS.UI.Scheduler
     using DataSet = System.Data.DataSet;
     using DataTable = System.Data.DataTable;
     using DataRow = System.Data.DataRow;
-    using FolderNames = OPUS.Global.FolderNames;
-    using FromOperation = OPUS.Lib.FromOperation;
+    // stands nowhere: using FolderNames = OPUS.Global.FolderNames;
+    // stands nowhere: using FromOperation = OPUS.Lib.FromOperation;
     using String = System.String;
 
     internal static class UIBookingService
