@@ -976,5 +976,20 @@ namespace OPUS.UI.Scheduler
 				return false;
 			}
 		}
+
+		private void PrintAbsentee(object sender, System.EventArgs e)
+		{
+			objUI.PrintAbsenteeLetter(_selectedTimeSlot.Date,_selectedTimeSlot.RespEmployeeID, ((Booking)_selectedTimeSlot).Patient.ActorID);
+			_selectedTimeSlot = null;
+			_appGrid.UnSelectBooking();
+			_appGrid.ResetBlocking();
+		}
+
+		private void EditPreDef_Click(object sender, System.EventArgs e)
+		{
+			_objUI.OpenBookingModel(frmScheduler);
+			_objUI.GetBookingModelDynamic();
+			IniInsertMenu();
+		}
 	}
 }

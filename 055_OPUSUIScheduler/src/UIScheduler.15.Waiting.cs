@@ -1,9 +1,7 @@
-// Left out: members that wait for what stands nowhere in the build (the grid and its forms SchedulerUI/frmScheduler/frmBooking/OpusAppGrid and other screens of this part still out, 032's SMS, service members, types and enum members of other versions).
+// Left out: the child allowance report of the Economic Timebook Statistics licence; its form frmChildAllowanceReport stands
+// nowhere and nothing tells what it sums (the clinic's ChildAllowance rate, the children's time).
 // Moved unchanged from UIScheduler.15.cs; each member with its first error:
-//   public void OpenPlannerEmployee(Form parentForm, int employeeID)  --  CS0246: The type or namespace name 'frmPlannerEmployee' could not be found (are you missing a using directive or an assembly reference?)
-//   public void OpenBookingModel(Form parentForm)  --  CS0246: The type or namespace name 'frmBookingModel' could not be found (are you missing a using directive or an assembly reference?)
 //   public Form GetChildAllowanceReport()  --  CS0246: The type or namespace name 'frmChildAllowanceReport' could not be found (are you missing a using directive or an assembly reference?)
-//   public void OpenPlannerDialog()  --  CS0246: The type or namespace name 'frmPlanner' could not be found (are you missing a using directive or an assembly reference?)
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -29,34 +27,9 @@ namespace OPUS.UI.Scheduler
 {
     public partial class UIScheduler
     {
-
-
-
-        public void OpenPlannerEmployee(Form parentForm, int employeeID)
-        {
-            new frmPlannerEmployee(employeeID, this).ShowDialog(parentForm);
-            // The employee data is refreshed after the dialog closes, whatever result it returned.
-            var opus = OpusGlobal.Instance();
-            opus.RefreshActiveEmployee(this, employeeID);
-            opus.RefreshEmployees(this);
-        }
-
-        public void OpenBookingModel(Form parentForm)
-        {
-            new frmBookingModel(this).ShowDialog(parentForm);
-        }
-
         public Form GetChildAllowanceReport()
         {
             return new frmChildAllowanceReport();
-        }
-
-        public void OpenPlannerDialog()
-        {
-            var f = new frmPlanner(plannerID);
-            f.ShowDialog();
-            // The planner ID is taken from the dialog whatever button closed it.
-            plannerID = f.PlannerID;
         }
     }
 }

@@ -18,6 +18,7 @@ using OPUS.UI;
 // stands nowhere: using OPUS.UI.Forms;
 using OPUS.UI.General;
 using AuditTable = OPUS.Main.AuditTable;
+using frmPlanner = OPUS.UI.Main.frmPlanner; // the planner dialog, in the namespace SchedulerUI names it under
 
 namespace OPUS.UI.Scheduler
 {
@@ -888,6 +889,31 @@ namespace OPUS.UI.Scheduler
         public void OpenTreatment(Treatment treatment)
         {
             new TreatmentUI(this, treatment).DisplayDialog();
+        }
+
+        public void OpenPlannerDialog()
+        {
+            var f = new frmPlanner(plannerID);
+            f.ShowDialog();
+            // The planner ID is taken from the dialog whatever button closed it.
+            plannerID = f.PlannerID;
+        }
+
+
+
+
+        public void OpenPlannerEmployee(Form parentForm, int employeeID)
+        {
+            new frmPlannerEmployee(employeeID, this).ShowDialog(parentForm);
+            // The employee data is refreshed after the dialog closes, whatever result it returned.
+            var opus = OpusGlobal.Instance();
+            opus.RefreshActiveEmployee(this, employeeID);
+            opus.RefreshEmployees(this);
+        }
+
+        public void OpenBookingModel(Form parentForm)
+        {
+            new frmBookingModel(this).ShowDialog(parentForm);
         }
     }
 

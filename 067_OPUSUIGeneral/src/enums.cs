@@ -285,7 +285,11 @@ namespace OPUS.UI.General
 		Default = Standard,
 		Recall_7007 = RecallCard,
 		// 062's HelfoReports prints the copy of the HELFO claim forms (the scanned claim pages) with it: the claim form type.
-		HelfoKbKopi = Trygdeskjema
+		HelfoKbKopi = Trygdeskjema,
+		// 055's frmAppointments prints the appointment list as a plain report (A4_PORTRAIT) and the patient's appointment
+		// cards on the card's profile (A4_RECEIPT), as frmBooking and frmScheduler print the same card.
+		A4_PORTRAIT = Standard,
+		A4_RECEIPT = AppmtCard
 	}
 
 	/// <summary>

@@ -371,7 +371,10 @@ namespace OPUS.Main
         // DentalCare type under another name.
         dental = DentalCare,
         // 062's cls_HELFO.SkrivNoAlleRegn: the same per-employee claim query as 023's dental type.
-        Project = DentalCare
+        Project = DentalCare,
+        // 055's frmAppointments reads the clinic's own card texts in the Danish installation of this type; its sibling
+        // frmBooking reads them for the Danish Opus installation: the Opus type.
+        Digitalrøntgen = Opus
     }
 
     [Serializable]

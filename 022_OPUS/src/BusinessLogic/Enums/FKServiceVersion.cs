@@ -80,6 +80,15 @@ namespace OPUS.BusinessLogic.Enums
         // 007's frmJrLinje.GetATBNumber (s8): interface 2.0 counts the ATB amounts, 2.2 and later flag them; the first two
         // interface-2 versions in order.
         Version20 = VersionFKInterface2ab_1,
-        Version22 = VersionFKInterface2ab_2
+        Version22 = VersionFKInterface2ab_2,
+        // 055's frmToday (the FK patient check of today's patients) names the versions by the web method each calls
+        // (v2_0 -> TandenCheckPatients_V2 ... v8_0 -> _V8), as Version1..Version7 above.
+        v2_0 = VersionFKInterface2ab_1,
+        v3_0 = VersionFKInterface2ab_2,
+        v4_0 = VersionFKInterface2b_1,
+        v5_0 = VersionFKInterface2b_2,
+        v6_0 = VersionFKInterface2b_3,
+        v7_0 = VersionFKInterface2b_5,
+        v8_0 = VersionFKInterface2b_8
     }
 }
