@@ -253,4 +253,41 @@ VisFeil:
         AdoCon.Close()
         AdoCon = Nothing
     End Sub
+
+    ''' <summary>
+    ''' Prints one invoice for every other journal line that shares anbetid and RID with a line on
+    ''' invoice lngFaktID. Lines with Kode 22000 are skipped. Only rows with an invoice ID lead to a
+    ''' print.
+    ''' </summary>
+    Public Sub NoPrintAll(ByVal lngFaktID As Integer)
+        On Error GoTo VisFeil
+        Dim strSQL As String
+        Dim rs As ADODB.Recordset
+        ' The 'B' half returns payment IDs, which the loop reads and skips. UNION also drops
+        ' duplicate rows: two partner lines with the same ID, PID and hon give one row. F and B
+        ' IDs are ordered together by TempID.
+        strSQL = "(Select 'F' as Prefix,JPas.FaktID as TempID, JPas.PID,JOS.hon from Journal as JOS inner join journal as JPas on " & _
+                 "JOS.anbetid = JPas.anbetid AND JOS.RID = JPas.RID where JOS.Kode <> 22000 And JOS.FaktID = " & lngFaktID & " and JOS.id <> JPas.id and not JPas.FaktID is null) " & _
+                 "Union (Select 'B' as Prefix, JPas.BetID as TempID, JPas.PID,JOS.Hon from Journal as JOS inner join journal as JPas on " & _
+                 "JOS.anbetid = JPas.anbetid AND JOS.RID = JPas.RID where JOS.Kode <> 22000 And JOS.FaktID = " & lngFaktID & " and JOS.id <> JPas.id and not JPas.BetID is Null) order by TempID"
+        rs = New ADODB.Recordset
+        rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        rs.Open(strSQL, UpgradeSupport.AdoCon, adOpenForwardOnly, adLockReadOnly)
+        Do While Not rs.EOF
+            If rs.Fields("Prefix").Value = "F" Then
+                ' prnFaktId is set for each row just before the print call, so it always holds the
+                ' current row's invoice ID.
+                prnFaktId = rs.Fields("TempID").Value
+                PrintFaktura(rs.Fields("PID").Value, True)
+            End If
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        rs = Nothing
+        Exit Sub
+VisFeil:
+        errMod.VisErr("NorskNoPrintAll")
+        Err.Clear()
+    End Sub
+
 End Module

@@ -27,6 +27,14 @@ Partial Public Module Norsk
         Ref20Min = 20
         Ref15Min = 15
         Ref10Min = 10
+        ' s8-norsk: the orthodontic refund classes SkrivNoTrygdSkjema18 names; their numbers are the RefusjonOrto codes that
+        ' SkrivNoTrygdSkjema14/15/16 (Norsk.33-35) tick the same report boxes with (Image11 3, Image18 5, Image13 2, Image19 4,
+        ' Image15 1).
+        BarnaTK18 = 3
+        VoksneTK65 = 5
+        BarnaTK30 = 2
+        VoksneTK80 = 4
+        BarnaTK100 = 1
     End Enum
 
     ''' <summary>
@@ -54,6 +62,31 @@ Partial Public Module Norsk
         TannskadeA = 22
         TannskadeB = 23
         MEvne = 24
+        ' s8-norsk: the names frmNOTrygdRegning's VisData08/26 give the 2008 claim types: each name carries its number, which
+        ' is the type's value above (IkkeSatt, "not set", is Ingen). BroF, BittFTKJ and EkstraKjFK are the free-card types
+        ' VisType08-24 show the chkFrikort08 box of their number for beside BittF: the others of IsFrikortRef08/09 (PerioA 11,
+        ' SAMK 12, PerioB 9).
+        TRRegning_0_Den = 0
+        IkkeSatt = 0
+        TilskuddsRegning_3_Tre = 3
+        ProteseRegning_4_Fire = 4
+        KjeveortRegning_5_Fem = 5
+        Retrokasseoppgjor_7_Syv = 7
+        TRRegningUtenFriKort_9_Ni = 9
+        ForlengetRegning_11_Elleve = 11
+        EndeligRegning_12_Toll = 12
+        MellombehandlingsRegning_14_Fjorten = 14
+        SluttRegning_16_Seksten = 16
+        TilskuddSupplering_18_Atten = 18
+        DirekteRegningTilSosialkontor_19_Nitten = 19
+        ForlengetRegningMillomstadieTilskottoreListepris_20_Tjue = 20
+        EndeligRegningTilbakebetaling_21_Tjueen = 21
+        EndeligRegningIkkeServant_22_Tjueto = 22
+        FlereTannreguleringsregninger2004_23_Tjuetre = 23
+        RegningForTannbehandlingUtført2004_24_Tjuefire = 24
+        BroF = 11
+        BittFTKJ = 12
+        EkstraKjFK = 9
     End Enum
 
     Public Enum OpusNRefType09
@@ -88,6 +121,11 @@ Partial Public Module Norsk
         Tanntap = 29
         Orto = 30
         Tak2Perio = 31
+        ' s8-norsk: the free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
+        ' (the others of IsFrikortRef08/09: PerioA 11, SAMK 12, PerioB 9).
+        BroF = 11
+        BittFTKJ = 12
+        EkstraKjFK = 9
     End Enum
 
     Public Enum OpusNRefType14
@@ -117,6 +155,11 @@ Partial Public Module Norsk
         ' new: the IS2013 coverage list (FillcboNODekning) ends with this member, shown with NoRefTypeLangTekst13, whose only
         ' text past the named members is 28 (the 2013 set's US75år, "Undersøkelse fra fylte 75 år"); 28 is free here.
         Jegeriskole = 28
+        ' s8-norsk: the free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
+        ' (the others of IsFrikortRef08/09: PerioA 11, SAMK 12, PerioB 9).
+        BroF = 11
+        BittFTKJ = 12
+        EkstraKjFK = 9
     End Enum
 
     Public Enum OpusNRefType15
@@ -143,6 +186,21 @@ Partial Public Module Norsk
         RøntgenLege = 26
         TUFKjort = 27
         Tanntap = 29
+        ' s8-norsk: the free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
+        ' (the others of IsFrikortRef08/09: PerioA 11, SAMK 12, PerioB 9).
+        BroF = 11
+        BittFTKJ = 12
+        EkstraKjFK = 9
+        ' s8-norsk: aBitt stands beside Bitt and BittF in IsFrikortRef15/24, whose sets differ from IsFrikortRef09/14 only in
+        ' PerioB: its place there is SAMK's. BittFSenior (SkrivNoTrygdSkjema17, beside BittF), Readmition/ReadOnly
+        ' (SkrivNoTrygdSkjema21) and Tillegg_G/exc_Tillegg_G (SkrivNoTrygdSkjema25), the fillings, root fillings and extractions
+        ' under supplement G, stand for no type of this list: the next free values.
+        aBitt = 12
+        BittFSenior = 30
+        Readmition = 31
+        [ReadOnly] = 32
+        Tillegg_G = 33
+        exc_Tillegg_G = 34
     End Enum
 
     Public Enum OpusNRefType19
@@ -204,6 +262,20 @@ Partial Public Module Norsk
         ' _insuranceSystem with (= 200807 in ShowJaw and SetTVR2008: the dental care support of July 2008): new.
         IS200801 = IS2008
         System200807 = 200807 ' new
+        ' s8-norsk: frmNOTrygdRegning (and frmNoEndreRefusjon) name the unset system None, Unknown and Unknow beside IS2007.
+        None = NoDefined
+        Unknown = NoDefined
+        Unknow = NoDefined
+        ' s8-norsk: 056's collective claim menu items (mnuSamleregningTrygdekontor13-22) name the systems P2013 ... P2021.
+        P2013 = IS2013
+        P2014 = IS2014
+        P2015 = IS2015
+        P2016 = IS2016
+        P2017 = IS2017
+        P2018 = IS2018
+        P2019 = IS2019
+        P2020 = IS2020
+        P2021 = IS2021
     End Enum
 
     Public Enum OpusNRefType25
@@ -350,6 +422,11 @@ Partial Public Module Norsk
         Tanntap = 29
         Orto = 30
         Tak2Perio = 31
+        ' s8-norsk: the free-card types frmNOTrygdRegning's VisType shows the chkFrikort08 box of their number for beside BittF
+        ' (the others of IsFrikortRef08/09: PerioA 11, SAMK 12, PerioB 9).
+        BroF = 11
+        BittFTKJ = 12
+        EkstraKjFK = 9
     End Enum
 
     Public Enum OpusNRefType
@@ -369,6 +446,28 @@ Partial Public Module Norsk
         StonadUbet = 13
         Infeksjonsforebyggende = 14
         Kreft = 15
+        ' s8-norsk: frmNOTrygdSoknad names the types by their numbers (Ref0 none, Ref4 occupational injury, Ref7 orthodontics,
+        ' Ref9/Ref10 perio rehabilitation) and the unset type ErklUtenRef (0, as its RALLAVIK copy sets it).
+        Ref0 = Ingen
+        Ref4 = YrkesSkade
+        Ref7 = Orto
+        Ref9 = PerioRehab
+        Ref10 = PerioRehabImplantat
+        ErklUtenRef = Ingen
+        ' s8-norsk: the claim types of another version that frmNOTrygdRegning's VisData/IniGridCols (conservation, endodontics,
+        ' prosthetics, periodontitis, sick bay, tooth, prosthesis kinds) and frmNOTrygdSoknad's IniGridCols (TR, TRBarn) name;
+        ' no option button or sibling gives them a number: the next free values.
+        Konservering = 16
+        Endodonti = 17
+        Protese = 18
+        Periodontitt = 19
+        Sykestue = 20
+        Tann = 21
+        ProteOU = 22
+        ProteIns = 23
+        ProteG = 24
+        TR = 25
+        TRBarn = 26
     End Enum
 
 
@@ -680,4 +779,83 @@ Partial Public Module Norsk
         Return myRuleEngine.Check_GyldigOppgjør(_TVRID, _Direkte)
 
     End Function
+
+    Sub HelfoStartOppgjorRegning(ByVal _direkte As Boolean, ByVal _pid As Int64, ByVal _rid As Int64, ByVal _bid As Int64, ByVal _tamedlinjetype As LinjeTyper)
+
+        Try
+
+            Dim rs As ADODB.Recordset
+            Dim iStr As String
+            Dim tmpfrm As frmNOTrygdRegning
+            ' OrgKode separates line kinds. IkkeTilbakefort keeps only lines where OrgKode is
+            ' null, Tilbakefort keeps only lines where it is set, and Begge adds no filter.
+            Select Case _tamedlinjetype
+                Case LinjeTyper.Begge
+                    iStr = ""
+                Case LinjeTyper.IkkeTilbakefort
+                    iStr = " AND (OrgKode IS NULL) "
+
+                Case LinjeTyper.Tilbakefort
+                    iStr = " AND (NOT (OrgKode IS NULL)) "
+
+            End Select
+
+            ' Each step of 100 moves one insurance year, because OpusNInsuranceSystem codes are
+            ' the year followed by "01". For example, 200701, 200801 and so on up to 202601 gives
+            ' 20 passes. A new year needs both a new enum member and a new upper bound here.
+            For y As Integer = OpusNInsuranceSystem.IS2007 To OpusNInsuranceSystem.IS2026 Step 100
+                ' Only the 2007 pass also takes lines with InsuranceSystem = 0, so lines with no
+                ' system set are settled as 2007. That pass also gives the form BID 0 instead of
+                ' _bid.
+                If y = OpusNInsuranceSystem.IS2007 Then
+                    rs = New ADODB.Recordset
+                    If _direkte Then
+                        ' Direct settlement takes Debitering 'D', or 'F' with FKHon set. Lines
+                        ' already tied to a TVRID, or with status P or STP, are never picked up
+                        ' again.
+                        rs.Open("SELECT Journal.* FROM Journal WHERE BID = " & _bid & " AND RID = " & _rid & " AND PID = " & _pid & " AND Kode > 0 AND (NOT Hon IS NULL OR NOT FKHon IS NULL) AND NOT Fordeling IS NULL AND (Debitering IN ('D') OR (Debitering IN ('F') AND NOT FKHon IS NULL)) AND (NOT STATUS IN('P','STP')) AND TVRID IS NULL " & iStr & " And (Insurancesystem=0 or InsuranceSystem=" & y & ")", AdoCon, 1, 3)
+                    Else
+                        ' Non-direct settlement takes an empty or null Debitering, or 'F' with
+                        ' FKHon1 set.
+                        rs.Open("SELECT Journal.* FROM Journal WHERE BID = " & _bid & " AND RID = " & _rid & " AND PID = " & _pid & " AND Kode > 0 AND (NOT Hon IS NULL OR NOT FKHon IS NULL) AND NOT Fordeling IS NULL AND ((Debitering IS NULL OR Debitering IN ('')) OR (Debitering IN ('F') AND NOT FKHon1 IS NULL)) AND (NOT STATUS IN('P','STP')) AND TVRID IS NULL " & iStr & " And (Insurancesystem=0 or InsuranceSystem=" & y & ")", AdoCon, 1, 3)
+                    End If
+
+                    If Not rs.EOF Then
+                        tmpfrm = New frmNOTrygdRegning
+                        tmpfrm.InsuranceSystem = CType(y, OpusNInsuranceSystem)
+                        ' TaMedLinjer is only assigned for Tilbakefort, so the other choices leave
+                        ' the form's own default.
+                        If _tamedlinjetype = LinjeTyper.Tilbakefort Then tmpfrm.TaMedLinjer = LinjeTyper.Tilbakefort
+                        tmpfrm.DirekteOppgjor = _direkte
+                        tmpfrm.BID = 0
+                        ' ShowDialog blocks, so the settlement forms open one after another in
+                        ' ascending year order. A year with no matching lines opens no form.
+                        tmpfrm.ShowDialog()
+                        tmpfrm = Nothing
+
+                    End If
+                Else
+                    rs = New ADODB.Recordset
+                    If _direkte Then
+                        rs.Open("SELECT Journal.* FROM Journal WHERE BID = " & _bid & " AND RID = " & _rid & " AND PID = " & _pid & " AND Kode > 0 AND (NOT Hon IS NULL OR NOT FKHon IS NULL) AND NOT Fordeling IS NULL AND (Debitering IN ('D') OR (Debitering IN ('F') AND NOT FKHon IS NULL)) AND (NOT STATUS IN('P','STP')) AND TVRID IS NULL " & iStr & " And InsuranceSystem=" & y, AdoCon, 1, 3)
+                    Else
+                        rs.Open("SELECT Journal.* FROM Journal WHERE BID = " & _bid & " AND RID = " & _rid & " AND PID = " & _pid & " AND Kode > 0 AND (NOT Hon IS NULL OR NOT FKHon IS NULL) AND NOT Fordeling IS NULL AND ((Debitering IS NULL OR Debitering IN ('')) OR (Debitering IN ('F') AND NOT FKHon1 IS NULL)) AND (NOT STATUS IN('P','STP')) AND TVRID IS NULL " & iStr & " And InsuranceSystem=" & y, AdoCon, 1, 3)
+                    End If
+                    If Not rs.EOF Then
+                        tmpfrm = New frmNOTrygdRegning
+                        tmpfrm.InsuranceSystem = CType(y, OpusNInsuranceSystem)
+                        If _tamedlinjetype = LinjeTyper.Tilbakefort Then tmpfrm.TaMedLinjer = LinjeTyper.Tilbakefort
+                        tmpfrm.DirekteOppgjor = _direkte
+                        tmpfrm.BID = _bid
+                        tmpfrm.ShowDialog()
+                        tmpfrm = Nothing
+
+                    End If
+                End If
+            Next
+
+        Catch ex As Exception
+        End Try
+    End Sub
+
 End Module

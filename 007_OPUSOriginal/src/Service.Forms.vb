@@ -58,47 +58,9 @@ ErrorHandler:
 
     End Sub
 
-
-
-
-
     ' s7-c: GetPaymentSurveyForm and GetTurnOverSurveyForm2 stand in Service.Screens.vb again (frmPaymentView and frmOmsetn2 build).
     ' s7-c: frmOmsetn and Utestående build now, but not their constructors (frmOmsetn.Waiting.vb: Entity.BILLING, Permission.SEARCH_MASTER_LICENSE, SettingType.SYSTEM and its SetPermissions' rights stand nowhere; Utest_ende.Waiting.vb: SetPermissions' Entity.Order, Permission.ItemApprove/ItemApprove_Link), and frmOmsetn's data load HentData stands nowhere: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient wait for those. (s7-T: they build now and stand in Service.vb.)
 
-
-
-
-
-    ''' <summary>
-    ''' Same routine as PrintIA050622_09. Only the insurance system differs: IS2010 instead of
-    ''' IS2009.
-    ''' </summary>
-    Sub PrintIA050622_10() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050622_10
-        SkrivNoSamleregning09(0, True, Norsk.OpusNInsuranceSystem.IS2010, "")
-    End Sub
-
-    Sub PrintIA050622_09() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050622_09
-        SkrivNoSamleregning09(0, True, Norsk.OpusNInsuranceSystem.IS2009, "")
-    End Sub
-
-    Sub PrintIA050622() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050622
-        SkrivNoSamleregning08(0, True, "")
-    End Sub
-
-    Sub PrintIA050618() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050618
-        SkrivNoSamleregning(0, True)
-    End Sub
-
-    Sub PrintIA050614() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050614
-        SkrivNoTrygdRegnAnnen(0, True)
-    End Sub
-    Sub PrintIA050620() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050620
-        SkrivNoTrygdSkjema08(0, True, False, "")
-    End Sub
-
-    Sub PrintIA050612() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050612
-        SkrivNoTrygdSkjema(0, True)
-    End Sub
     ''' <summary>
     ''' Wrapper over RollBackTVR, with the arguments passed in the same order.
     ''' </summary>

@@ -10,10 +10,6 @@ Partial Class Service
         End Try
     End Sub
 
-    Sub PrintIA050616() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050616
-        SkrivNoTrygdRegnOrto(0, True)
-    End Sub
-
 
 
 End Class

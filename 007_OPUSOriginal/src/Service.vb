@@ -1076,4 +1076,39 @@ ErrorHandler:
 
     End Function
 
+    ''' <summary>
+    ''' Same routine as PrintIA050622_09. Only the insurance system differs: IS2010 instead of
+    ''' IS2009.
+    ''' </summary>
+    Sub PrintIA050622_10() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050622_10
+        SkrivNoSamleregning09(0, True, Norsk.OpusNInsuranceSystem.IS2010, "")
+    End Sub
+
+    Sub PrintIA050622_09() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050622_09
+        SkrivNoSamleregning09(0, True, Norsk.OpusNInsuranceSystem.IS2009, "")
+    End Sub
+
+    Sub PrintIA050622() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050622
+        SkrivNoSamleregning08(0, True, "")
+    End Sub
+
+    Sub PrintIA050618() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050618
+        SkrivNoSamleregning(0, True)
+    End Sub
+
+    Sub PrintIA050614() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050614
+        SkrivNoTrygdRegnAnnen(0, True)
+    End Sub
+    Sub PrintIA050620() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050620
+        SkrivNoTrygdSkjema08(0, True, False, "")
+    End Sub
+
+    Sub PrintIA050612() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050612
+        SkrivNoTrygdSkjema(0, True)
+    End Sub
+
+    Sub PrintIA050616() Implements BusinessLogic.Interfaces.IClassicService.PrintIA050616
+        SkrivNoTrygdRegnOrto(0, True)
+    End Sub
+
 End Class

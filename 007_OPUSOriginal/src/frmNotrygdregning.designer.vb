@@ -6,7 +6,7 @@ Partial Friend Class frmNOTrygdRegning
     Friend PreventSaving As Boolean = False
     Private TilsagnQuestion As Boolean = False
     Private _WorkDate As String = ""
-    Private TaMedLinjer As Norsk.LinjeTyper = Norsk.LinjeTyper.IkkeTilbakefort
+    Friend TaMedLinjer As Norsk.LinjeTyper = Norsk.LinjeTyper.IkkeTilbakefort
     Private ICDUpdate As Boolean = True
     Private uKurr As String = ""
     Private sBeh As String = ""

@@ -5,7 +5,7 @@ Partial Public Class rptNoTRegningOrto07
     ''' WithEvents lets handlers attach to the detail section with a Handles clause. Because it is
     ''' Private, callers reach the section only through the controls it holds.
     ''' </summary>
-    Private WithEvents Detail As DataDynamics.ActiveReports.Detail = Nothing
+    Friend WithEvents Detail As DataDynamics.ActiveReports.Detail = Nothing
     ''' <summary>
     ''' Every control field starts as Nothing. It stays Nothing until InitializeComponent runs in
     ''' the constructor, so no field initializer or shared code may touch a control before New has

@@ -36,12 +36,14 @@ namespace OPUS.Main
             mnuSkjemaTandbhdl.Name = "mnuSkjemaTandbhdl";
             mnuSkjemaTandbhdl.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl.Text = "Skjema for tannbehandling IA 05-06.&12";
+            mnuSkjemaTandbhdl.Click += new System.EventHandler(mnuSkjemaTandbhdl_Click);
             // 
             // mnuSkjemaTandbhdl08
             // 
             mnuSkjemaTandbhdl08.Name = "mnuSkjemaTandbhdl08";
             mnuSkjemaTandbhdl08.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl08.Text = "Skjema for tannbehandling IA 05-06.&20";
+            mnuSkjemaTandbhdl08.Click += new System.EventHandler(mnuSkjemaTandbhdl08_Click);
             // 
             // mnuSkjemaTandbhdl09
             // 
@@ -55,6 +57,7 @@ namespace OPUS.Main
             mnuSkjemaTandbhdl13.Name = "mnuSkjemaTandbhdl13";
             mnuSkjemaTandbhdl13.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl13.Text = "Skjema for tannbehandling IA 05-06.20 (2013)";
+            mnuSkjemaTandbhdl13.Click += new System.EventHandler(mnuSkjemaTandbhdl13_Click);
             // 
             // mnuSkjemaTandbhdl14
             // 
@@ -68,138 +71,161 @@ namespace OPUS.Main
             mnuSkjemaTandbhdl15.Name = "mnuSkjemaTandbhdl15";
             mnuSkjemaTandbhdl15.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl15.Text = "Skjema for tannbehandling IA 05-06.20 (2015)";
+            mnuSkjemaTandbhdl15.Click += new System.EventHandler(mnuSkjemaTandbhdl15_Click);
             // 
             // mnuSkjemaTandbhdl16
             // 
             mnuSkjemaTandbhdl16.Name = "mnuSkjemaTandbhdl16";
             mnuSkjemaTandbhdl16.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl16.Text = "Skjema for tannbehandling IA 05-06.20 (2016)";
+            mnuSkjemaTandbhdl16.Click += new System.EventHandler(mnuSkjemaTandbhdl16_Click);
             // 
             // mnuSkjemaTandbhdl17
             // 
             mnuSkjemaTandbhdl17.Name = "mnuSkjemaTandbhdl17";
             mnuSkjemaTandbhdl17.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl17.Text = "Skjema for tannbehandling IA 05-06.20 (2017)";
+            mnuSkjemaTandbhdl17.Click += new System.EventHandler(mnuSkjemaTandbhdl17_Click);
             // 
             // mnuSkjemaTandbhdl18
             // 
             mnuSkjemaTandbhdl18.Name = "mnuSkjemaTandbhdl18";
             mnuSkjemaTandbhdl18.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl18.Text = "Skjema for tannbehandling IA 05-06.20 (2018)";
+            mnuSkjemaTandbhdl18.Click += new System.EventHandler(mnuSkjemaTandbhdl18_Click);
             // 
             // mnuSkjemaTandbhdl19
             // 
             mnuSkjemaTandbhdl19.Name = "mnuSkjemaTandbhdl19";
             mnuSkjemaTandbhdl19.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl19.Text = "Skjema for tannbehandling IA 05-06.20 (2019)";
+            mnuSkjemaTandbhdl19.Click += new System.EventHandler(mnuSkjemaTandbhdl19_Click);
             // 
             // mnuSkjemaTandbhdl20
             // 
             mnuSkjemaTandbhdl20.Name = "mnuSkjemaTandbhdl20";
             mnuSkjemaTandbhdl20.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl20.Text = "Skjema for tannbehandling IA 05-06.20 (2020)";
+            mnuSkjemaTandbhdl20.Click += new System.EventHandler(mnuSkjemaTandbhdl20_Click);
             // 
             // mnuSkjemaTandbhdl21
             // 
             mnuSkjemaTandbhdl21.Name = "mnuSkjemaTandbhdl21";
             mnuSkjemaTandbhdl21.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl21.Text = "Skjema for tannbehandling IA 05-06.20 (2021)";
+            mnuSkjemaTandbhdl21.Click += new System.EventHandler(mnuSkjemaTandbhdl21_Click);
             // 
             // mnuSkjemaTandbhdl22
             // 
             mnuSkjemaTandbhdl22.Name = "mnuSkjemaTandbhdl22";
             mnuSkjemaTandbhdl22.Size = new System.Drawing.Size(344, 22);
             mnuSkjemaTandbhdl22.Text = "Skjema for tannbehandling IA 05-06.20 (2022-2023)";
+            mnuSkjemaTandbhdl22.Click += new System.EventHandler(mnuSkjemaTandbhdl22_Click);
             // 
             // mnuRegningTandbhl
             // 
             mnuRegningTandbhl.Name = "mnuRegningTandbhl";
             mnuRegningTandbhl.Size = new System.Drawing.Size(344, 22);
             mnuRegningTandbhl.Text = "Regning &tannbehandling IA 05-06.14";
+            mnuRegningTandbhl.Click += new System.EventHandler(mnuRegningTandbhl_Click);
             // 
             // mnuRegningKjeveOrt
             // 
             mnuRegningKjeveOrt.Name = "mnuRegningKjeveOrt";
             mnuRegningKjeveOrt.Size = new System.Drawing.Size(344, 22);
             mnuRegningKjeveOrt.Text = "Regning &kjeveortopedi IA 05-06.16";
+            mnuRegningKjeveOrt.Click += new System.EventHandler(mnuRegningKjeveOrt_Click);
             // 
             // mnuSamleregningTrygdekontor
             // 
             mnuSamleregningTrygdekontor.Name = "mnuSamleregningTrygdekontor";
             mnuSamleregningTrygdekontor.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor.Text = "Samleregning trygdekontor IA 05-06.1&8";
+            mnuSamleregningTrygdekontor.Click += new System.EventHandler(mnuSamleregningTrygdekontor_Click);
             // 
             // mnuSamleregningTrygdekontor08
             // 
             mnuSamleregningTrygdekontor08.Name = "mnuSamleregningTrygdekontor08";
             mnuSamleregningTrygdekontor08.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor08.Text = "Samleregning trygdekontor IA 05-0&6.22";
+            mnuSamleregningTrygdekontor08.Click += new System.EventHandler(mnuSamleregningTrygdekontor08_Click);
             // 
             // mnuSamleregningTrygdekontor09
             // 
             mnuSamleregningTrygdekontor09.Name = "mnuSamleregningTrygdekontor09";
             mnuSamleregningTrygdekontor09.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor09.Text = "Samleregning trygdekontor IA 0&5-06.22 (2009)";
+            mnuSamleregningTrygdekontor09.Click += new System.EventHandler(mnuSamleregningTrygdekontor09_Click);
             // 
             // mnuSamleregningTrygdekontor13
             // 
             mnuSamleregningTrygdekontor13.Name = "mnuSamleregningTrygdekontor13";
             mnuSamleregningTrygdekontor13.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor13.Text = "Samleregning trygdekontor IA 05-06.22 (2013)";
+            mnuSamleregningTrygdekontor13.Click += new System.EventHandler(mnuSamleregningTrygdekontor13_Click);
             // 
             // mnuSamleregningTrygdekontor14
             // 
             mnuSamleregningTrygdekontor14.Name = "mnuSamleregningTrygdekontor14";
             mnuSamleregningTrygdekontor14.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor14.Text = "Samleregning trygdekontor IA 05-06.22 (2014)";
+            mnuSamleregningTrygdekontor14.Click += new System.EventHandler(this.mnuSamleregningTrygdekontor14_Click);
             // 
             // mnuSamleregningTrygdekontor15
             // 
             mnuSamleregningTrygdekontor15.Name = "mnuSamleregningTrygdekontor15";
             mnuSamleregningTrygdekontor15.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor15.Text = "Samleregning trygdekontor IA 05-06.22 (2015)";
+            mnuSamleregningTrygdekontor15.Click += new System.EventHandler(mnuSamleregningTrygdekontor15_Click);
             // 
             // mnuSamleregningTrygdekontor16
             // 
             mnuSamleregningTrygdekontor16.Name = "mnuSamleregningTrygdekontor16";
             mnuSamleregningTrygdekontor16.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor16.Text = "Samleregning trygdekontor IA 05-06.22 (2016)";
+            mnuSamleregningTrygdekontor16.Click += new System.EventHandler(mnuSamleregningTrygdekontor16_Click);
             // 
             // mnuSamleregningTrygdekontor17
             // 
             mnuSamleregningTrygdekontor17.Name = "mnuSamleregningTrygdekontor17";
             mnuSamleregningTrygdekontor17.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor17.Text = "Samleregning trygdekontor IA 05-06.22 (2017)";
+            mnuSamleregningTrygdekontor17.Click += new System.EventHandler(mnuSamleregningTrygdekontor17_Click);
             // 
             // mnuSamleregningTrygdekontor18
             // 
             mnuSamleregningTrygdekontor18.Name = "mnuSamleregningTrygdekontor18";
             mnuSamleregningTrygdekontor18.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor18.Text = "Samleregning trygdekontor IA 05-06.22 (2018)";
+            mnuSamleregningTrygdekontor18.Click += new System.EventHandler(mnuSamleregningTrygdekontor18_Click);
             // 
             // mnuSamleregningTrygdekontor19
             // 
             mnuSamleregningTrygdekontor19.Name = "mnuSamleregningTrygdekontor19";
             mnuSamleregningTrygdekontor19.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor19.Text = "Samleregning trygdekontor IA 05-06.22 (2019)";
+            mnuSamleregningTrygdekontor19.Click += new System.EventHandler(mnuSamleregningTrygdekontor19_Click);
             // 
             // mnuSamleregningTrygdekontor20
             // 
             mnuSamleregningTrygdekontor20.Name = "mnuSamleregningTrygdekontor20";
             mnuSamleregningTrygdekontor20.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor20.Text = "Samleregning trygdekontor IA 05-06.22 (2020)";
+            mnuSamleregningTrygdekontor20.Click += new System.EventHandler(mnuSamleregningTrygdekontor20_Click);
             // 
             // mnuSamleregningTrygdekontor21
             // 
             mnuSamleregningTrygdekontor21.Name = "mnuSamleregningTrygdekontor21";
             mnuSamleregningTrygdekontor21.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor21.Text = "Samleregning trygdekontor IA 05-06.22 (2021)";
+            mnuSamleregningTrygdekontor21.Click += new System.EventHandler(mnuSamleregningTrygdekontor21_Click);
             // 
             // mnuSamleregningTrygdekontor22
             // 
             mnuSamleregningTrygdekontor22.Name = "mnuSamleregningTrygdekontor22";
             mnuSamleregningTrygdekontor22.Size = new System.Drawing.Size(344, 22);
             mnuSamleregningTrygdekontor22.Text = "Samleregning trygdekontor IA 05-06.22 (2022-2023)";
+            mnuSamleregningTrygdekontor22.Click += new System.EventHandler(mnuSamleregningTrygdekontor22_Click);
             // 
             // mnuNSBClaim
             // 

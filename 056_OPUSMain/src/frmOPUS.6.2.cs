@@ -437,5 +437,221 @@ namespace OPUS.Main
             UI.Main.UIMain main = new UI.Main.UIMain();
             return main.CheckPassword(UI.Main.OpusPWType.Prescription, -1, "-1", -1, "-1");
         }
+
+        private void mnuSamleregningTrygdekontor13_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning13(0, true, Original.Norsk.OpusNInsuranceSystem.P2013);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSamleregningTrygdekontor14_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning14(0, true, Original.Norsk.OpusNInsuranceSystem.P2014);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSamleregningTrygdekontor15_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning15(0, true, Original.Norsk.OpusNInsuranceSystem.P2015);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSamleregningTrygdekontor16_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning16(0, true, Original.Norsk.OpusNInsuranceSystem.P2016);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSamleregningTrygdekontor17_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning17(0, true, Original.Norsk.OpusNInsuranceSystem.P2017);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSamleregningTrygdekontor18_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning18(0, true, Original.Norsk.OpusNInsuranceSystem.P2018);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        /// <summary>
+        /// Samleregninger gjeldende fra 01.01.19
+        /// </summary>
+        private void mnuSamleregningTrygdekontor19_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning19(0, true, Original.Norsk.OpusNInsuranceSystem.P2019);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        /// <summary>
+        /// Samleregninger gjeldende fra 01.01.20
+        /// </summary>
+        private void mnuSamleregningTrygdekontor20_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning20(0, true, Original.Norsk.OpusNInsuranceSystem.P2020);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        /// <summary>
+        /// Samleregninger gjeldende fra 01.01.21
+        /// </summary>
+        private void mnuSamleregningTrygdekontor21_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning21(0, true, Original.Norsk.OpusNInsuranceSystem.P2021);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        /// <summary>
+        /// Samleregninger gjeldende fra 01.01.22
+        /// </summary>
+        private void mnuSamleregningTrygdekontor22_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoSamleregning22(0, true, Original.Norsk.OpusNInsuranceSystem.P2021);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSkjemaTandbhdl13_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoTrygdSkjema13(0, true, false);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSkjemaTandbhdl15_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoTrygdSkjema15(0, true, false);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSkjemaTandbhdl16_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoTrygdSkjema16(0, true, false);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSkjemaTandbhdl17_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoTrygdSkjema17(0, true, false);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSkjemaTandbhdl18_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoTrygdSkjema18(0, true, false);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSkjemaTandbhdl19_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoTrygdSkjema19(0, true, false);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSkjemaTandbhdl20_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                Original.Norsk.SkrivNoTrygdSkjema20(0, true, false);
+            }
+            catch (Exception ex)
+            {
+                UI.General.UserMessage.ShowError(this, ex.ToString());
+            }
+        }
     }
 }

@@ -32,32 +32,6 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS : frmBase
     {
-        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema21'
-        private void mnuSkjemaTandbhdl21_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OPUS.Original.Norsk.SkrivNoTrygdSkjema21(0, true, false, "");
-            }
-            catch (Exception ex)
-            {
-                UserMessage.ShowError(this, ex.ToString());
-            }
-        }
-
-        // waits for: 'Norsk' does not contain a definition for 'SkrivNoTrygdSkjema22'
-        private void mnuSkjemaTandbhdl22_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                OPUS.Original.Norsk.SkrivNoTrygdSkjema22(0, true, false, "");
-            }
-            catch (Exception ex)
-            {
-                UserMessage.ShowError(this, ex.ToString());
-            }
-        }
-
         // waits for: 'GUISettings' does not contain a definition for 'Reset'
         private void mnuGradientGUI_Click(object sender, EventArgs e)
         {

@@ -383,5 +383,29 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void mnuSkjemaTandbhdl21_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OPUS.Original.Norsk.SkrivNoTrygdSkjema21(0, true, false, "");
+            }
+            catch (Exception ex)
+            {
+                UserMessage.ShowError(this, ex.ToString());
+            }
+        }
+
+        private void mnuSkjemaTandbhdl22_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                OPUS.Original.Norsk.SkrivNoTrygdSkjema22(0, true, false, "");
+            }
+            catch (Exception ex)
+            {
+                UserMessage.ShowError(this, ex.ToString());
+            }
+        }
     }
 }

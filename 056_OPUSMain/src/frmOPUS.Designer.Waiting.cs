@@ -64,58 +64,6 @@ namespace OPUS.Main
         // frmOPUS.3.Designer.cs
         private void WaitingHandlers_frmOPUS_3_Designer_cs()
         {
-            // line 39
-            mnuSkjemaTandbhdl.Click += new System.EventHandler(mnuSkjemaTandbhdl_Click);
-            // line 46
-            mnuSkjemaTandbhdl08.Click += new System.EventHandler(mnuSkjemaTandbhdl08_Click);
-            // line 60
-            mnuSkjemaTandbhdl13.Click += new System.EventHandler(mnuSkjemaTandbhdl13_Click);
-            // line 74
-            mnuSkjemaTandbhdl15.Click += new System.EventHandler(mnuSkjemaTandbhdl15_Click);
-            // line 81
-            mnuSkjemaTandbhdl16.Click += new System.EventHandler(mnuSkjemaTandbhdl16_Click);
-            // line 88
-            mnuSkjemaTandbhdl17.Click += new System.EventHandler(mnuSkjemaTandbhdl17_Click);
-            // line 95
-            mnuSkjemaTandbhdl18.Click += new System.EventHandler(mnuSkjemaTandbhdl18_Click);
-            // line 102
-            mnuSkjemaTandbhdl19.Click += new System.EventHandler(mnuSkjemaTandbhdl19_Click);
-            // line 109
-            mnuSkjemaTandbhdl20.Click += new System.EventHandler(mnuSkjemaTandbhdl20_Click);
-            // line 116
-            mnuSkjemaTandbhdl21.Click += new System.EventHandler(mnuSkjemaTandbhdl21_Click);
-            // line 123
-            mnuSkjemaTandbhdl22.Click += new System.EventHandler(mnuSkjemaTandbhdl22_Click);
-            // line 130
-            mnuRegningTandbhl.Click += new System.EventHandler(mnuRegningTandbhl_Click);
-            // line 137
-            mnuRegningKjeveOrt.Click += new System.EventHandler(mnuRegningKjeveOrt_Click);
-            // line 144
-            mnuSamleregningTrygdekontor.Click += new System.EventHandler(mnuSamleregningTrygdekontor_Click);
-            // line 151
-            mnuSamleregningTrygdekontor08.Click += new System.EventHandler(mnuSamleregningTrygdekontor08_Click);
-            // line 158
-            mnuSamleregningTrygdekontor09.Click += new System.EventHandler(mnuSamleregningTrygdekontor09_Click);
-            // line 165
-            mnuSamleregningTrygdekontor13.Click += new System.EventHandler(mnuSamleregningTrygdekontor13_Click);
-            // line 172
-            mnuSamleregningTrygdekontor14.Click += new System.EventHandler(this.mnuSamleregningTrygdekontor14_Click);
-            // line 179
-            mnuSamleregningTrygdekontor15.Click += new System.EventHandler(mnuSamleregningTrygdekontor15_Click);
-            // line 186
-            mnuSamleregningTrygdekontor16.Click += new System.EventHandler(mnuSamleregningTrygdekontor16_Click);
-            // line 193
-            mnuSamleregningTrygdekontor17.Click += new System.EventHandler(mnuSamleregningTrygdekontor17_Click);
-            // line 200
-            mnuSamleregningTrygdekontor18.Click += new System.EventHandler(mnuSamleregningTrygdekontor18_Click);
-            // line 207
-            mnuSamleregningTrygdekontor19.Click += new System.EventHandler(mnuSamleregningTrygdekontor19_Click);
-            // line 214
-            mnuSamleregningTrygdekontor20.Click += new System.EventHandler(mnuSamleregningTrygdekontor20_Click);
-            // line 221
-            mnuSamleregningTrygdekontor21.Click += new System.EventHandler(mnuSamleregningTrygdekontor21_Click);
-            // line 228
-            mnuSamleregningTrygdekontor22.Click += new System.EventHandler(mnuSamleregningTrygdekontor22_Click);
             // line 236
             mnuNSBClaim.Click += new System.EventHandler(mnuNSBClaim_Click);
             // line 339

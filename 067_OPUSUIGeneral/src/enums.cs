@@ -283,7 +283,16 @@ namespace OPUS.UI.General
 		Default = Standard,
 		Recall_7007 = RecallCard,
 		// 062's HelfoReports prints the copy of the HELFO claim forms (the scanned claim pages) with it: the claim form type.
-		HelfoKbKopi = Trygdeskjema
+		HelfoKbKopi = Trygdeskjema,
+		// 007's Norsk claim prints of the other years (s8-norsk) pass these: the claim forms (NAV 05-06.12 and 05-06.20,
+		// Del I/II) print on the claim form type, as their siblings SkrivNoTrygdSkjema17/18 do; the bills and collective
+		// claims (NAV 05-06.14/.16/.18/.22) as a plain report, the Standard profile, as SkrivNoSamleregning20/21 do.
+		SELECTED_PAGE = Trygdeskjema, LabelPrint = Trygdeskjema, ptPrint = Trygdeskjema, PRINTER_AUTO_END_DOCKED = Trygdeskjema,
+		Rasterize_Trygdeskjema = Trygdeskjema, CheckSilentSet = Trygdeskjema, CustomerPrint = Trygdeskjema, Copy = Trygdeskjema,
+		Original = Standard, Privat = Standard, SamleregningAuto = Standard, ptPDFexport = Standard, WHTextFile = Standard,
+		pyDirectly = Standard, Main = Standard, Samleregning = Standard, FileAndAutomation = Standard, PrintReport = Standard,
+		eRepGeneral_Side_start = Standard, PrintWithPrinterSetupLetter = Standard, RapportPrint = Standard, Download = Standard,
+		ExportAndPrint = Standard
 	}
 
 	/// <summary>

@@ -10,14 +10,6 @@ namespace OPUS.BusinessLogic.Interfaces
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
         void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
-        void PrintIA050612();
-        void PrintIA050620();
-        void PrintIA050614();
-        void PrintIA050616();
-        void PrintIA050618();
-        void PrintIA050622();
-        void PrintIA050622_09();
-        void PrintIA050622_10();
         void ExportDG();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
         System.Windows.Forms.Form GetGalbemexLinkAppRec();

@@ -82,5 +82,14 @@ namespace OPUS.BusinessLogic.Interfaces
         bool OKToOpenBalance(short loadType);
         System.Windows.Forms.Form GetChildDentalCareForm();
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
+        // s8-norsk: 007's Norwegian claim forms and collective claims of 2007-2010 (Service.PrintIA0506xx over Norsk's prints).
+        void PrintIA050612();
+        void PrintIA050620();
+        void PrintIA050614();
+        void PrintIA050616();
+        void PrintIA050618();
+        void PrintIA050622();
+        void PrintIA050622_09();
+        void PrintIA050622_10();
     }
 }
