@@ -87,6 +87,27 @@ Partial Public Module Norsk
         BroF = 11
         BittFTKJ = 12
         EkstraKjFK = 9
+        ' s8-norsk: the RALLAVIK pieces of frmNOTrygdRegning (VisData24) name the claim type "not in use" _0 (Ingen) and these
+        ' others; no option button or sibling gives them a number: the next free values.
+        _0 = 0
+        Kombinert = 25
+        FrikortRef = 26
+        RefusjonKjedeHoved = 27
+        RefusjonKjedeDetalj = 28
+        Bidrag = 29
+        Egen = 30
+        [Private] = 31
+        EROppsummering = 32
+        EgenRegning = 33
+        Stonad = 34
+        Yrkesskadetrygd = 35
+        EgenandelRef = 36
+        Times = 37
+        BidragEFY = 38
+        OrtodontiBidrag = 39
+        OrtodontiPrivat = 40
+        OrtodontiStonad = 41
+        StonadEFY = 42
     End Enum
 
     Public Enum OpusNRefType09
@@ -160,6 +181,37 @@ Partial Public Module Norsk
         BroF = 11
         BittFTKJ = 12
         EkstraKjFK = 9
+        ' s8-norsk: the claim types the RALLAVIK piece of frmNOTrygdRegning (VisData22) names; no option button or sibling
+        ' gives them a number: the next free values.
+        IT_GTbFp2014 = 30
+        IT_GKbEp2014 = 31
+        IT_GIGp2016 = 32
+        IT_GIGp2010 = 33
+        IT_GIGp2014 = 34
+        IT_Forstegangregning = 35
+        Ny_8_1_1 = 36
+        Ny_8_1_2 = 37
+        Ny_8_2_1 = 38
+        Ny_8_3_1 = 39
+        Ny_8_4_1 = 40
+        Ny_8_4_2 = 41
+        Ny_8_4_3 = 42
+        Ny_8_4_4 = 43
+        Ny_8_5_1 = 44
+        Ny_8_5_5 = 45
+        Ny_8_5_6 = 46
+        IT_NotRefusjon = 47
+        IT_FremtidigProp = 48
+        IT_FremtidigProtese = 49
+        IT_FremtidigTannregulering = 50
+        IT_KorrektionForstegangregning = 51
+        IT_KorrektionNyRegning = 52
+        IT_Bidrag = 53
+        IT_Bidragsberegning = 54
+        IT_Bidragsvedtak = 55
+        IT_StonadUtbetalt = 56
+        IT_YrkesSkadeTrygdRegning_Krav = 57
+        IT_YrkesSkadeTrygdRegning_Regning = 58
     End Enum
 
     Public Enum OpusNRefType15

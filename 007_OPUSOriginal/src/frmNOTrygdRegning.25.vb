@@ -175,4 +175,287 @@ Partial Friend Class frmNOTrygdRegning
         Me.dtpHenvisningsDato.Value = henvisningsDato
     End Sub
 
+
+
+    Private Sub lstDekningsgrad08_SelectedIndexChanged(ByVal sender As System.Object, _
+ByVal e As System.EventArgs) Handles lstDekningsgrad08.SelectedIndexChanged
+        ' The coverage type is set to 7 whichever item is selected. m_Fordeling carries the same
+        ' number as a Short.
+        m_RegnType = 7
+        m_Fordeling = CShort(m_RegnType)
+        Try
+            ' If the check box array has no element at this index, the exception is caught and
+            ' UseFrikort falls back to False.
+            UseFrikort = chkFrikort08(CShort(m_RegnType)).Checked
+        Catch ex As Exception
+            UseFrikort = False
+        End Try
+        Select Case InsuranceSystem
+            Case Norsk.OpusNInsuranceSystem.IS2008
+                VisType08(CType(m_RegnType, Norsk.OpusNRefType08))
+                VisData08(m_RegnType)
+            Case Norsk.OpusNInsuranceSystem.IS2009, Norsk.OpusNInsuranceSystem.IS2010, Norsk.OpusNInsuranceSystem.IS2011
+                VisType09(CType(m_RegnType, Norsk.OpusNRefType09))
+                If DirekteOppgjor Then
+                    Call VisDatoer09(m_RegnType, UseFrikort, "")
+                    ' With no dates listed, an empty date is passed. The last argument is True
+                    ' only under direct settlement.
+                    If lstDato.Items.Count > 0 Then Call VisData09(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData09(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData09(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+                ' Types 7 and 18 always get option 1. Otherwise the choice follows the birth date,
+                ' and a missing or invalid birth date leaves the options as they were.
+                If m_RegnType = 7 Or m_RegnType = 18 Then
+                    optRettighet(1).Checked = True
+                ElseIf IsDate(objPas.PasFDato) Then
+                    ' DateDiff with Year counts calendar-year boundaries, not full years. A
+                    ' patient born late in a year and checked early in the year 20 years later
+                    ' counts as 20 while still 19, and so gets option 1.
+                    If DateDiff(DateInterval.Year, objPas.PasFDato, Today) < 20 Then optRettighet(0).Checked = True Else optRettighet(1).Checked = True
+                End If
+                If DirekteOppgjor Then
+                    Try
+                        ' Setting index 0 on an empty list throws. The Catch below turns that into
+                        ' doing nothing. Only a new claim (RegnID 0) gets its first date
+                        ' preselected.
+                        If RegnID = 0 Then lstDato.SelectedIndex = 0
+                    Catch ex As Exception
+                        'Ingen datoer tilgjengelig
+                    End Try
+                End If
+                ' FillNoBehForm only runs for a new claim, so an opened claim keeps its stored
+                ' treatment form.
+                If RegnID = 0 Then Call FillNoBehForm(CType(m_RegnType, Norsk.OpusNRefType14))
+
+                ' Lets queued window messages, such as repaints after the list and option changes,
+                ' run before the handler returns.
+                System.Windows.Forms.Application.DoEvents()
+            Case Norsk.OpusNInsuranceSystem.IS2012
+                VisType09(CType(m_RegnType, Norsk.OpusNRefType09))
+                If DirekteOppgjor Then
+                    Call VisDatoer09(m_RegnType, UseFrikort, "")
+                    If lstDato.Items.Count > 0 Then Call VisData12(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData12(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData12(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+                If m_RegnType = 7 Or m_RegnType = 18 Then
+                    optRettighet(1).Checked = True
+                ElseIf IsDate(objPas.PasFDato) Then
+                    If DateDiff(DateInterval.Year, objPas.PasFDato, Today) < 20 Then optRettighet(0).Checked = True Else optRettighet(1).Checked = True
+                End If
+                If DirekteOppgjor Then
+                    Try
+                        If RegnID = 0 Then lstDato.SelectedIndex = 0
+                    Catch ex As Exception
+                        'Ingen datoer tilgjengelig
+                    End Try
+                End If
+                If RegnID = 0 Then Call FillNoBehForm(CType(m_RegnType, Norsk.OpusNRefType14))
+
+                System.Windows.Forms.Application.DoEvents()
+            Case Norsk.OpusNInsuranceSystem.IS2013
+                VisType09(CType(m_RegnType, Norsk.OpusNRefType09))
+                If DirekteOppgjor Then
+                    Call VisDatoer09(m_RegnType, UseFrikort, "")
+                    If lstDato.Items.Count > 0 Then Call VisData13(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData13(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData13(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+                If m_RegnType = 7 Or m_RegnType = 18 Then
+                    optRettighet(1).Checked = True
+                ElseIf IsDate(objPas.PasFDato) Then
+                    If DateDiff(DateInterval.Year, objPas.PasFDato, Today) < 20 Then optRettighet(0).Checked = True Else optRettighet(1).Checked = True
+                End If
+                If DirekteOppgjor Then
+                    Try
+                        If RegnID = 0 Then lstDato.SelectedIndex = 0
+                    Catch ex As Exception
+                        'Ingen datoer tilgjengelig
+                    End Try
+                End If
+                If RegnID = 0 Then Call FillNoBehForm(CType(m_RegnType, Norsk.OpusNRefType14))
+
+                System.Windows.Forms.Application.DoEvents()
+            Case Norsk.OpusNInsuranceSystem.IS2014
+                VisType14(CType(m_RegnType, Norsk.OpusNRefType14))
+                If DirekteOppgjor Then
+                    Call VisDatoer14(m_RegnType, UseFrikort, "", True)
+                    If lstDato.Items.Count > 0 Then Call VisData14(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData14(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData14(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+                If m_RegnType = 7 Or m_RegnType = 18 Then
+                    Me.optRettighet(1).Checked = True
+                ElseIf IsDate(objPas.PasFDato) Then
+                    If DateDiff(DateInterval.Year, objPas.PasFDato, Today) < 20 Then Me.optRettighet(0).Checked = True Else Me.optRettighet(1).Checked = True
+                End If
+                If DirekteOppgjor Then
+                    Try
+                        If RegnID = 0 Then Me.lstDato.SelectedIndex = 0
+                    Catch ex As Exception
+                        'Ingen datoer tilgjengelig
+                    End Try
+                End If
+                If RegnID = 0 Then Call FillNoBehForm(CType(m_RegnType, Norsk.OpusNRefType14))
+
+                System.Windows.Forms.Application.DoEvents()
+            Case Norsk.OpusNInsuranceSystem.IS2015
+                ' IS2015 and later branches stop after loading data. Their option and date steps
+                ' follow after the Select.
+                VisType15(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14(m_RegnType, UseFrikort, "", True)
+                    If lstDato.Items.Count > 0 Then Call VisData15(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData15(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData15(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2016
+                VisType15(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14(m_RegnType, UseFrikort, "", True)
+                    If lstDato.Items.Count > 0 Then Call VisData16(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData16(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData16(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2017
+                VisType15(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14(m_RegnType, UseFrikort, "", True)
+                    If lstDato.Items.Count > 0 Then Call VisData17(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData17(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData17(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2018
+                VisType15(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14(m_RegnType, UseFrikort, "", True)
+                    If lstDato.Items.Count > 0 Then Call VisData18(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData18(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData18(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2019
+                VisType15(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14(m_RegnType, UseFrikort, "", True)
+                    If lstDato.Items.Count > 0 Then Call VisData19(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData19(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData19(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2020
+                VisType15(m_RegnType)
+                If DirekteOppgjor Then
+                    ' From IS2020 on, the dates come from VisDatoer14and20 instead of VisDatoer14.
+                    Call VisDatoer14and20(m_RegnType, UseFrikort, "")
+                    If lstDato.Items.Count > 0 Then Call VisData20(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData20(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData20(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2021
+                VisType15(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14and20(m_RegnType, UseFrikort, "")
+                    If lstDato.Items.Count > 0 Then Call VisData21(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData21(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData21(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2022
+                VisType15(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14and20(m_RegnType, UseFrikort, "")
+                    If lstDato.Items.Count > 0 Then Call VisData22(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData22(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData22(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2023
+                VisType15(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14and20(m_RegnType, UseFrikort, "")
+                    If lstDato.Items.Count > 0 Then Call VisData23(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData23(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData23(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2024
+                ' From IS2024 on, the type display uses VisType24 instead of VisType15.
+                VisType24(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14and20(m_RegnType, UseFrikort, "")
+                    If lstDato.Items.Count > 0 Then Call VisData24(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData24(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData24(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2025
+                VisType24(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14and20(m_RegnType, UseFrikort, "")
+                    If lstDato.Items.Count > 0 Then Call VisData25(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData25(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData25(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+            Case Norsk.OpusNInsuranceSystem.IS2026
+                VisType24(m_RegnType)
+                If DirekteOppgjor Then
+                    Call VisDatoer14and20(m_RegnType, UseFrikort, "")
+                    If lstDato.Items.Count > 0 Then Call VisData26(m_Fordeling, Me.InsuranceSystem, lstDato.SelectedItem.ToString, True) Else Call VisData26(m_Fordeling, Me.InsuranceSystem, "", True)
+                Else
+                    Call VisData26(m_Fordeling, Me.InsuranceSystem, "", False)
+                End If
+        End Select
+
+        ' The Select branches for IS2015 and IS2016 only load type and data, so the option,
+        ' first-date and form steps for them run here, after the data is in place.
+        If Me.InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2015 Or Me.InsuranceSystem = Norsk.OpusNInsuranceSystem.IS2016 Then
+            If m_RegnType = 7 Or m_RegnType = 18 Then
+                Me.optRettighet(1).Checked = True
+            ElseIf IsDate(objPas.PasFDato) Then
+                If DateDiff(DateInterval.Year, objPas.PasFDato, Today) < 20 Then Me.optRettighet(0).Checked = True Else Me.optRettighet(1).Checked = True
+            End If
+            If DirekteOppgjor Then
+                Try
+                    If RegnID = 0 Then Me.lstDato.SelectedIndex = 0
+                Catch ex As Exception
+                    'Ingen datoer tilgjengelig
+                End Try
+            End If
+            If RegnID = 0 Then Call FillNoBehForm(CType(m_RegnType, Norsk.OpusNRefType14))
+
+            System.Windows.Forms.Application.DoEvents()
+        ElseIf Me.InsuranceSystem >= 201701 Then
+            If m_RegnType = 7 Or m_RegnType = 18 Then
+                Me.optRettighet(1).Checked = True
+            ElseIf IsDate(objPas.PasFDato) Then
+                If DateDiff(DateInterval.Year, objPas.PasFDato, Today) < 20 Then Me.optRettighet(0).Checked = True Else Me.optRettighet(1).Checked = True
+            End If
+            If DirekteOppgjor Then
+                Try
+                    If RegnID = 0 Then Me.lstDato.SelectedIndex = 0
+                Catch ex As Exception
+                    'Ingen datoer tilgjengelig
+                End Try
+            End If
+            If RegnID = 0 Then Call FillNoBehForm(CType(m_RegnType, Norsk.OpusNRefType14))
+
+            System.Windows.Forms.Application.DoEvents()
+        End If
+    End Sub
+
+    Private Sub btGetSpecialistHpr_Click(ByVal sender As System.Object, _
+    ByVal e As System.EventArgs) Handles btGetSpecialistHpr.Click
+        Dim tmp As Integer = MainOpus.GLBLong
+
+        Call OpenSearchWindow(sender, OPUS.Data.Main.ActorType.Orthodontist, False, False, Nothing)
+        If tmp <> MainOpus.GLBLong Then Call GetHpr(MainOpus.GLBLong)
+        MainOpus.GLBLong = tmp
+
+    End Sub
+
+    Private Sub btnGetDentalHygenistHpr_Click(ByVal sender As System.Object, _
+    ByVal e As System.EventArgs) Handles btnGetDentalHygenistHpr.Click
+        Dim tmp As Integer = MainOpus.GLBLong
+
+        Call OpenSearchWindow(sender, OPUS.Data.Main.ActorType.DentalHygienist, False, False, Nothing)
+        If tmp <> MainOpus.GLBLong Then Call GetHpr(MainOpus.GLBLong)
+        MainOpus.GLBLong = tmp
+    End Sub
+
 End Class

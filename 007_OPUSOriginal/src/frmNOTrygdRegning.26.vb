@@ -222,4 +222,63 @@ Partial Friend Class frmNOTrygdRegning
         ' enables OK is undone here.
         If _eeaBlocksDirectSettlement AndAlso cmdOK.Enabled Then cmdOK.Enabled = False
     End Sub
+
+
+    Private Function GetEeaBannerLines() As IList(Of String)
+        Dim p = OpusGlobal.Instance.ActiveCustomerHandler.Data
+        Dim idStatus = EeaIdStatusRule.FromPatient(CType(p.BirthDate, Date?), CStr(p.PersonalNo), CBool(p.HasDNumber))
+        ' When the coverage lock is not active, the empty list makes the banner go away.
+        If Not EeaRules.IsCoverageLockActive(idStatus, Date.Today) Then Return New List(Of String)()
+        ' Documents are loaded once per form instance and reused by every later check.
+        If _eeaDocuments Is Nothing Then
+            _eeaDocuments = (New NoPatientEeaDocumentAccessor()).GetOpenDocuments(OpusGlobal.Instance.ActiveCustomer.ActorID)
+        End If
+        Return EeaMessages.ForSettlementBanner(
+            idStatus,
+            _eeaDocuments,
+            GetSettlementTreatmentDates(),
+            Date.Today,
+            "dd.MM.yyyy")
+    End Function
+
+    ''' <summary>
+    ''' Shows a banner when the patient's EEA documents do not cover the
+    ''' treatment dates of the settlement, and blocks direct settlement
+    ''' (the OK button) while the banner applies.
+    ''' Only runs for a new settlement (RegnID = 0).
+    ''' </summary>
+    Private Sub ApplyEeaSettlementCheck()
+        ' Settlements that already exist are never checked.
+        If RegnID <> 0 Then Exit Sub
+        Try
+            Dim bannerLines As IList(Of String) = GetEeaBannerLines()
+            If bannerLines.Count > 0 Then
+                SetEeaBanner(String.Join(vbCrLf, bannerLines) & vbCrLf & EeaMessages.SettlementBannerClosing)
+            Else
+                SetEeaBanner("")
+            End If
+            If DirekteOppgjor Then
+                ' Recomputed on every check. An empty result clears the flag, which stops the
+                ' EnabledChanged handler from holding OK disabled.
+                _eeaBlocksDirectSettlement = bannerLines.Count > 0
+                If _eeaBlocksDirectSettlement Then cmdOK.Enabled = False
+            End If
+        Catch ex As Exception
+            VisErr(Me, ex, "frmNOTrygdRegning.ApplyEeaSettlementCheck")
+        End Try
+    End Sub
+
+    Private Sub lstDato_SelectedIndexChanged_Eea(sender As Object, e As EventArgs) Handles lstDato.SelectedIndexChanged
+        If bLoaded AndAlso DirekteOppgjor Then ApplyEeaSettlementCheck()
+    End Sub
+
+    Private Sub optType_CheckedChanged_Eea(sender As Object, e As EventArgs) Handles optType.CheckedChanged, optType08.CheckedChanged
+        If bLoaded AndAlso Not DirekteOppgjor AndAlso CBool(sender.Checked) Then
+            ' Unchecking a button also raises CheckedChanged, so only the newly checked one
+            ' triggers the check. BeginInvoke runs it after the current event handling has
+            ' finished.
+            BeginInvoke(New MethodInvoker(AddressOf ApplyEeaSettlementCheck))
+        End If
+    End Sub
+
 End Class

@@ -367,4 +367,27 @@ err_:
     End Enum
 
 
+
+
+    Private Sub TDBGrid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TDBGrid.DoubleClick
+        ' Lines cannot be toggled once the application has an ID.
+        If SoknID > 0 Then Exit Sub
+
+        ' Moves the current row to the clicked row so the column values below come from that row.
+        TDBGrid.Row = TDBGrid.DestinationRow
+
+        Dim ID As Integer = CInt(DataKonv.IkkeNullTall(TDBGrid.Columns(Cols1.colID).Value))
+        ' An included line goes into the excluded set, and any other line is taken out of it. The
+        ' double click therefore flips the mark.
+        If TDBGrid.Columns(Cols1.colInclude).Value = "+" Then
+            OppdaterIkkeTaMed(ID, True)
+        Else
+            OppdaterIkkeTaMed(ID, False)
+        End If
+
+        ' Redraws the grid so the changed mark shows.
+        VisData(m_SoknType)
+
+    End Sub
+
 End Class

@@ -366,4 +366,237 @@ Partial Friend Class frmNOTrygdSoknad
         System.Windows.Forms.Application.DoEvents()
 
     End Sub
+
+
+    Private Sub cmdForrigeTannlege_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdForrigeTannlege.Click
+        Dim lngTmp As Integer
+        lngTmp = GLBLong ' Mellomlagre pasientID
+
+        OpenSearchWindow(eventSender, ActorType.PRACTITIONER, False, False, 0)
+
+        If lngTmp <> GLBLong Then
+            HentTL(GLBLong)
+
+        End If
+        GLBLong = lngTmp ' gjennoprett pasientID
+
+    End Sub
+
+    Private Sub frmNOTrygdSoknad_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        On Error GoTo LoadError
+
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+
+        m_IkkeTaMed = New Collection
+        m_SoknType = Norsk.OpusNRefType.ErklUtenRef
+        m_Dato = Date.FromOADate(0)
+        m_Tekniker = 0
+        m_Tid = 0
+        m_Ref = 0
+        m_Egen = 0
+        m_Hon = 0
+        m_Dekning = 0
+        m_Tillegg = 0
+
+        FillcboNoGrad(cboTannhelse)
+        FillcboNoGrad(cboMunnhygiene)
+        FillcboNoSkjemaType(cboSkjemaType)
+
+        'ID_Latin1_78 - 07.03.2007 - Fikser standarddatoer
+        cboDatoVedtakTilsagn.Value = Today
+        dtDatoSistFerdig.Value = Today
+        dtDatoSkade.Value = Today
+
+        SSTab2.Top = SSTab1.Top
+
+        lblPasNavnTxt.Text = objPas.PasENavn & ", " & objPas.PasFNavn
+        lblPasPersNrTxt.Text = VB6.Format(objPas.PasFDato, "ddmmyy") & " " & objPas.PasPersNr
+        lblPasAdresseTxt.Text = objPas.PasAdr1 & " " & objPas.PasPostNr & " " & objPas.PasPostSted
+        If objPas.Kommune <> "" Then
+            lblPasKommuneTxt.Text = KommNavnAvKommnr(objPas.Kommune)
+        Else
+            lblPasKommuneTxt.Text = KommNavnAvPostnr(objPas.PasPostNr)
+        End If
+
+        WkrPrint.IniWorker(pubWID, pubCID)
+
+        If SoknID > 0 Then
+            HentType(SoknID)
+            cmdPrint.Visible = True
+            cmdOK.Text = "&Lagre"
+        Else
+            m_Dato = Today
+            VisTyper(RegnID)
+        End If
+
+        Me.Text = "Tannlegeerklæring ved yrkesskade"
+        lblPasAddresse.Visible = False
+        lblPasAdresseTxt.Visible = False
+        lblPasKommune.Visible = False
+        lblPasKommuneTxt.Visible = False
+        lblPasNavn.Visible = False
+        lblPasNavnTxt.Visible = False
+        lblPasPersNr.Visible = False
+        lblPasPersNrTxt.Visible = False
+
+        Frame18.Visible = False
+        Frame0.Visible = False
+        SSTab1.Left = Frame0.Left
+        SSTab2.Left = Frame0.Left
+
+        bLoaded = True
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        Exit Sub
+
+LoadError:
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        VisErr("frmNoTrygdSoknad.Load")
+    End Sub
+
+    Private Sub IniGridCols(ByVal RefType As OpusNRefType)
+        Dim i As Integer
+        Dim iMax As Integer
+        Dim iWidth As Integer
+
+        With TDBGrid
+
+            iWidth = .Width - 50
+            .RecordSelectors = False
+            .Splits.Item(0).ExtendRightColumn = True
+
+            Select Case RefType
+                Case OpusNRefType.Tak2
+                    iMax = 11
+                Case OpusNRefType.PerioRehab, OpusNRefType.PerioRehabImplantat, OpusNRefType.TR, OpusNRefType.TRBarn
+                    iMax = 11
+                Case OpusNRefType.Orto
+                    iMax = 13
+                Case Else
+                    iMax = 12
+            End Select
+            For i = 0 To iMax
+                i = .Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn)
+            Next i
+        End With
+    End Sub
+
+    Private Sub chkFrikort_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFrikort.CheckStateChanged
+        Dim Index As Short = chkFrikort.GetIndex(eventSender)
+        If bLoaded Then
+            VisType(m_SoknType)
+            VisData(m_SoknType)
+        End If
+
+    End Sub
+
+    Private Sub optType_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optType.CheckedChanged
+        If eventSender.Checked Then
+            Dim Index As Short = optType.GetIndex(eventSender)
+            m_SoknType = Index
+            VisType(m_SoknType)
+            VisData(m_SoknType)
+        End If
+    End Sub
+
+    Private Sub VisType(ByVal SoknType As OpusNRefType)
+        arrGrid = New OPUSXarrayDB
+
+        SSTab1.Visible = False
+        SSTab2.Visible = False
+
+        IniGridCols(SoknType)
+
+        Select Case SoknType
+            Case OpusNRefType.YrkesSkade
+                SSTab2.Visible = True
+                chkPasientSamtykke.Visible = False
+
+                chkFrikort(9).Visible = False
+                chkFrikort(10).Visible = False
+
+                cboSkjemaType.Enabled = True
+
+                chkDatoSistFerdig.Visible = False
+                dtDatoSistFerdig.Visible = False
+
+                lblSum2.Visible = False
+                lblSum2.Text = ""
+                txtSum2.Visible = False
+
+                lblSum3.Visible = True
+                lblSum3.Text = "Sum tanntekniker"
+                txtSum3.Visible = True
+
+                If SoknType = OpusNRefType.Bidrag Then
+                    lblSum4.Text = "Bidragsgrunnlag"
+                Else
+                    lblSum4.Text = "Sum dekning"
+                End If
+
+            Case OpusNRefType.PerioRehab, OpusNRefType.PerioRehabImplantat
+                SSTab1.Visible = True
+                chkPasientSamtykke.Visible = True
+
+                chkFrikort(9).Visible = False
+                chkFrikort(10).Visible = False
+
+                chkFrikort(SoknType).Visible = True
+
+                cboSkjemaType.Enabled = False
+
+                chkDatoSistFerdig.Visible = False
+                dtDatoSistFerdig.Visible = False
+
+                lblSum2.Visible = True
+                lblSum2.Text = "Sum refusjon"
+                txtSum2.Visible = True
+
+                lblSum3.Visible = True
+                lblSum3.Text = "Sum egenandel"
+                txtSum3.Visible = True
+
+            Case OpusNRefType.Orto
+                chkPasientSamtykke.Visible = False
+                cboSkjemaType.Enabled = False
+                chkDatoSistFerdig.Visible = False
+                dtDatoSistFerdig.Visible = False
+                lblSum2.Visible = True
+                lblSum2.Text = "Sum tidsforbruk"
+                txtSum2.Visible = True
+
+                lblSum3.Visible = True
+                lblSum3.Text = "Sum honorar"
+                txtSum3.Visible = True
+
+            Case Else
+                SSTab1.Visible = True
+                chkPasientSamtykke.Visible = True
+                chkFrikort(9).Visible = False
+                chkFrikort(10).Visible = False
+                cboSkjemaType.Enabled = False
+                If SoknType = OpusNRefType.Bidrag Then
+                    chkDatoSistFerdig.Visible = True
+                    dtDatoSistFerdig.Visible = True
+                Else
+                    chkDatoSistFerdig.Visible = False
+                    dtDatoSistFerdig.Visible = False
+                End If
+
+                lblSum2.Visible = False
+                lblSum2.Text = ""
+                txtSum2.Visible = False
+                lblSum3.Visible = True
+                lblSum3.Text = "Sum tanntekniker"
+                txtSum3.Visible = True
+                If SoknType = OpusNRefType.Bidrag Then
+                    lblSum4.Text = "Bidragsgrunnlag"
+                Else
+                    lblSum4.Text = "Sum dekning"
+                End If
+
+        End Select
+
+
+    End Sub
+
 End Class

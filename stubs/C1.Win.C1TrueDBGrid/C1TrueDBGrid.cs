@@ -24,7 +24,7 @@ namespace C1.Win.C1TrueDBGrid
         }
     }
 
-    public partial class C1TrueDBGrid : UserControl, ISupportInitialize
+    public partial class C1TrueDBGrid : BaseGrid.Frame, ISupportInitialize
     {
         private readonly GridView view;
         private readonly FooterStrip footer;
@@ -245,7 +245,7 @@ namespace C1.Win.C1TrueDBGrid
         private void OnListChanged(object sender, ListChangedEventArgs e) { footer.Invalidate(); }
 
         /// <summary>The number of rows.</summary>
-        public int RowCount { get { return list == null ? 0 : list.Count; } }
+        public override int RowCount { get { return list == null ? 0 : list.Count; } }
 
         /// <summary>The current row (its index in the list as shown).</summary>
         public int Row

@@ -14,9 +14,9 @@ Imports RALLAVIK.UI.Main.AutoReader
 Imports C1.Win.C1TrueDBGrid
 
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Friend Class frmNOTrygdRegning
-    Inherits RALLAVIK.UI.General.frmBase
+    Inherits OPUS.UI.General.frmBase
 
     ''' <summary>
     ''' Fills the claim header and the line grid. With RegnID 0, a new claim is built from unbilled
@@ -24,7 +24,7 @@ Partial Friend Class frmNOTrygdRegning
     ''' journal row RegnID, along with all lines linked to it. _Dato, when it is a valid date,
     ''' limits new-claim lines to that treatment time or day.
     ''' </summary>
-    Private Sub VisData25(ByVal RegnType As Long, ByVal InsuranceSystem As Norsk.RallavikNInsuranceSystem, Optional ByVal _Dato As String = "", Optional ByVal KeepIDC10 As Boolean = False)
+    Private Sub VisData25(ByVal RegnType As Long, ByVal InsuranceSystem As Norsk.OpusNInsuranceSystem, Optional ByVal _Dato As String = "", Optional ByVal KeepIDC10 As Boolean = False)
 
         Dim q As String
         Dim i As String = ""
@@ -122,7 +122,7 @@ Partial Friend Class frmNOTrygdRegning
                         If DirekteOppgjor Then
                             If lstDekningsgrad08.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case Norsk.RallavikNInsuranceSystem.IS2025
+                                    Case Norsk.OpusNInsuranceSystem.IS2025
                                         Tall = Norsk.SisteTDelOppgjorNummer25(GLBPID, lRID, 0, aRef, VB6.GetItemData(lstDekningsgrad08, lstDekningsgrad08.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = CStr(Tall + 1)
@@ -130,7 +130,7 @@ Partial Friend Class frmNOTrygdRegning
                         Else
                             If lstDekningsgrad08.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case Norsk.RallavikNInsuranceSystem.IS2025
+                                    Case Norsk.OpusNInsuranceSystem.IS2025
                                         Tall = Norsk.SisteTDelRegningNummer25(GLBPID, lRID, 0, aRef, VB6.GetItemData(lstDekningsgrad08, lstDekningsgrad08.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = CStr(Tall + 1)
@@ -154,7 +154,7 @@ Partial Friend Class frmNOTrygdRegning
                         If DirekteOppgjor Then
                             If lstDekningsgrad08F.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case Norsk.RallavikNInsuranceSystem.IS2025
+                                    Case Norsk.OpusNInsuranceSystem.IS2025
                                         Tall = Norsk.SisteTDelOppgjorNummer25(GLBPID, lRID, 0, aRef, VB6.GetItemData(lstDekningsgrad08F, lstDekningsgrad08F.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = CStr(Tall + 1)
@@ -162,7 +162,7 @@ Partial Friend Class frmNOTrygdRegning
                         Else
                             If lstDekningsgrad08F.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case Norsk.RallavikNInsuranceSystem.IS2025
+                                    Case Norsk.OpusNInsuranceSystem.IS2025
                                         Tall = Norsk.SisteTDelRegningNummer25(GLBPID, lRID, 0, aRef, VB6.GetItemData(lstDekningsgrad08F, lstDekningsgrad08F.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = CStr(Tall + 1)
@@ -173,14 +173,14 @@ Partial Friend Class frmNOTrygdRegning
                     If aRef = 16 Then
                         If DirekteOppgjor Then
                             Select Case InsuranceSystem
-                                Case Norsk.RallavikNInsuranceSystem.IS2025
-                                    Tall = Norsk.SisteTDelOppgjorNummer25(GLBPID, lRID, 0, aRef, Norsk.RallavikNRefusion.Ref0)
+                                Case Norsk.OpusNInsuranceSystem.IS2025
+                                    Tall = Norsk.SisteTDelOppgjorNummer25(GLBPID, lRID, 0, aRef, Norsk.OpusNRefusion.Ref0)
                             End Select
                             txtDeloppgjørNummer.Text = CStr(Tall + 1)
                         Else
                             Select Case InsuranceSystem
-                                Case Norsk.RallavikNInsuranceSystem.IS2025
-                                    Tall = Norsk.SisteTDelRegningNummer25(GLBPID, lRID, 0, aRef, Norsk.RallavikNRefusion.Ref0)
+                                Case Norsk.OpusNInsuranceSystem.IS2025
+                                    Tall = Norsk.SisteTDelRegningNummer25(GLBPID, lRID, 0, aRef, Norsk.OpusNRefusion.Ref0)
                             End Select
                             txtDeloppgjørNummer.Text = CStr(Tall + 1)
                         End If
@@ -195,10 +195,10 @@ Partial Friend Class frmNOTrygdRegning
                         txtICD10.Text = ""
                     End If
                     If DirekteOppgjor Then
-                        Tall = Norsk.SisteTDelOppgjorNummer25(GLBPID, lRID, 0, aRef, Norsk.RallavikNRefusion.Ref0)
+                        Tall = Norsk.SisteTDelOppgjorNummer25(GLBPID, lRID, 0, aRef, Norsk.OpusNRefusion.Ref0)
                         txtDeloppgjørNummer.Text = CStr(Tall + 1)
                     Else
-                        Tall = Norsk.SisteTDelRegningNummer25(GLBPID, lRID, 0, aRef, Norsk.RallavikNRefusion.Ref0)
+                        Tall = Norsk.SisteTDelRegningNummer25(GLBPID, lRID, 0, aRef, Norsk.OpusNRefusion.Ref0)
                         txtDeloppgjørNummer.Text = CStr(Tall + 1)
                     End If
             End Select
@@ -616,7 +616,7 @@ Partial Friend Class frmNOTrygdRegning
                     ' For Ref50 lines the fee before refund is rounded to a whole unit, except for
                     ' NPE1 codes, which keep the exact value. Math.Round here uses banker's
                     ' rounding, so 412.5 becomes 412 and 413.5 becomes 414.
-                    If Rs.Fields("Refusjon").Value = Norsk.RallavikNRefusion.Ref50 Then
+                    If Rs.Fields("Refusjon").Value = Norsk.OpusNRefusion.Ref50 Then
                         If sCodeX.ToUpper = "NPE1".ToUpper Then    'Nyeproteseregel (NPE1)
                             HonorarFør80 = DataKonv.IkkeNullTall(Rs.Fields("FKHon2").Value)
                         Else
@@ -824,7 +824,7 @@ Partial Friend Class frmNOTrygdRegning
 
         ' Grid columns are only set up for IS2025.
         Select Case InsuranceSystem
-            Case Norsk.RallavikNInsuranceSystem.IS2025
+            Case Norsk.OpusNInsuranceSystem.IS2025
                 IniGridCols13(aRef)
         End Select
 
@@ -836,7 +836,7 @@ Partial Friend Class frmNOTrygdRegning
         TDBGrid.Rebind(True)
 
         Select Case InsuranceSystem
-            Case Norsk.RallavikNInsuranceSystem.IS2025
+            Case Norsk.OpusNInsuranceSystem.IS2025
                 ResizeGridCols13(aRef)
         End Select
         Windows.Forms.Cursor.Current = Cursors.Default

@@ -6,9 +6,9 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 #End Region
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Friend Class frmNOTrygdRegning
-    Inherits RALLAVIK.UI.General.frmBase
+    Inherits OPUS.UI.General.frmBase
 
     ''' <summary>
     ''' Loads the journal lines for one claim type into arrGrid and fills the claim fields and
@@ -17,7 +17,7 @@ Partial Friend Class frmNOTrygdRegning
     ''' new claims to that day or minute. KeepIDC10 only matters for new claims of types not named
     ''' in the first Select Case.
     ''' </summary>
-    Private Sub VisData22(ByVal RegnType As Long, ByVal InsuranceSystem As Norsk.RallavikNInsuranceSystem, Optional ByVal _Dato As String = "", Optional ByVal KeepIDC10 As Boolean = False)
+    Private Sub VisData22(ByVal RegnType As Long, ByVal InsuranceSystem As Norsk.OpusNInsuranceSystem, Optional ByVal _Dato As String = "", Optional ByVal KeepIDC10 As Boolean = False)
         Dim sWhere As String
         Dim sKrav As String = ""
         Dim sTid As String = ""
@@ -80,7 +80,7 @@ Partial Friend Class frmNOTrygdRegning
             Select Case iDRType
                 Case 0 ' None
                     ' Gjøres ikke
-                Case Norsk.RallavikNRefType14.IT_GTbFp2014, Norsk.RallavikNRefType14.IT_GKbEp2014, Norsk.RallavikNRefType14.IT_GIGp2016 ' Oppgjør
+                Case Norsk.OpusNRefType14.IT_GTbFp2014, Norsk.OpusNRefType14.IT_GKbEp2014, Norsk.OpusNRefType14.IT_GIGp2016 ' Oppgjør
                     arrGrid.ReDim(0, 0, 0, 12)
 
                     RC2 = New ADODB.Recordset
@@ -95,7 +95,7 @@ Partial Friend Class frmNOTrygdRegning
                         txtDiagnose.Text = BStr(RC2.Fields("Tekst").Value)
                     End If
 
-                    If iDRType = Norsk.RallavikNRefType14.IT_GTbFp2014 Then  ' Tilskudd ved behandling på fritt prisområde
+                    If iDRType = Norsk.OpusNRefType14.IT_GTbFp2014 Then  ' Tilskudd ved behandling på fritt prisområde
                         ' Finne delopppgjørnummeret
                         If lstDekningsgrad08.SelectedIndex > -1 Then
                             ' sKrav limits the journal query to the coverage class in the selected
@@ -109,7 +109,7 @@ Partial Friend Class frmNOTrygdRegning
                         If DirekteOppgjor = True Then
                             If lstDekningsgrad08.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case Norsk.RallavikNInsuranceSystem.IS2022
+                                    Case Norsk.OpusNInsuranceSystem.IS2022
                                         ' The next partial-settlement number is the last one plus
                                         ' 1, so a last number of 3 gives 4. DirekteOppgjor chooses
                                         ' between the settlement series and the invoice series.
@@ -122,14 +122,14 @@ Partial Friend Class frmNOTrygdRegning
                         Else
                             If lstDekningsgrad08.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case Norsk.RallavikNInsuranceSystem.IS2022
+                                    Case Norsk.OpusNInsuranceSystem.IS2022
                                         Kurs = Norsk.SisteTDelRegningNummer22(GLBPID, lRid, 0, RegnType, VB6.GetItemData(lstDekningsgrad08, lstDekningsgrad08.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = Kurs + 1
                             End If
                         End If
 
-                    ElseIf iDRType = Norsk.RallavikNRefType14.IT_GIGp2016 Then  ' Tilskudd ved ortodonti
+                    ElseIf iDRType = Norsk.OpusNRefType14.IT_GIGp2016 Then  ' Tilskudd ved ortodonti
                         ' Finne delopppgjørnummeret
                         If lstDekningsgrad08F.SelectedIndex > -1 Then
                             ' Item data 100 selects lines with a nonzero ForhojdErs; any other
@@ -145,7 +145,7 @@ Partial Friend Class frmNOTrygdRegning
                         If DirekteOppgjor = True Then
                             If lstDekningsgrad08F.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case Norsk.RallavikNInsuranceSystem.IS2022
+                                    Case Norsk.OpusNInsuranceSystem.IS2022
                                         Kurs = Norsk.SisteTDelOppgjorNummer22(GLBPID, lRid, 0, RegnType, VB6.GetItemData(lstDekningsgrad08F, lstDekningsgrad08F.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = Kurs + 1
@@ -153,7 +153,7 @@ Partial Friend Class frmNOTrygdRegning
                         Else
                             If lstDekningsgrad08F.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case Norsk.RallavikNInsuranceSystem.IS2022
+                                    Case Norsk.OpusNInsuranceSystem.IS2022
                                         Kurs = Norsk.SisteTDelRegningNummer22(GLBPID, lRid, 0, RegnType, VB6.GetItemData(lstDekningsgrad08F, lstDekningsgrad08F.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = Kurs + 1
@@ -161,18 +161,18 @@ Partial Friend Class frmNOTrygdRegning
                         End If
                     End If
 
-                    If iDRType = Norsk.RallavikNRefType14.IT_GKbEp2014 Then ' Bidrag ved ekstremprotetikk
+                    If iDRType = Norsk.OpusNRefType14.IT_GKbEp2014 Then ' Bidrag ved ekstremprotetikk
                         ' Finne delopppgjørnummeret
                         If DirekteOppgjor = True Then
                             Select Case InsuranceSystem
-                                Case Norsk.RallavikNInsuranceSystem.IS2022
-                                    Kurs = Norsk.SisteTDelOppgjorNummer22(GLBPID, lRid, 0, RegnType, Norsk.RallavikNRefusion.Ref0)
+                                Case Norsk.OpusNInsuranceSystem.IS2022
+                                    Kurs = Norsk.SisteTDelOppgjorNummer22(GLBPID, lRid, 0, RegnType, Norsk.OpusNRefusion.Ref0)
                             End Select
                             txtDeloppgjørNummer.Text = Kurs + 1
                         Else
                             Select Case InsuranceSystem
-                                Case Norsk.RallavikNInsuranceSystem.IS2022
-                                    Kurs = Norsk.SisteTDelRegningNummer22(GLBPID, lRid, 0, RegnType, Norsk.RallavikNRefusion.Ref0)
+                                Case Norsk.OpusNInsuranceSystem.IS2022
+                                    Kurs = Norsk.SisteTDelRegningNummer22(GLBPID, lRid, 0, RegnType, Norsk.OpusNRefusion.Ref0)
                             End Select
                             txtDeloppgjørNummer.Text = Kurs + 1
                         End If
@@ -187,10 +187,10 @@ Partial Friend Class frmNOTrygdRegning
                         txtICD10.Text = ""
                     End If
                     If DirekteOppgjor = True Then
-                        Kurs = Norsk.SisteTDelOppgjorNummer22(GLBPID, lRid, 0, RegnType, Norsk.RallavikNRefusion.Ref0)
+                        Kurs = Norsk.SisteTDelOppgjorNummer22(GLBPID, lRid, 0, RegnType, Norsk.OpusNRefusion.Ref0)
                         txtDeloppgjørNummer.Text = Kurs + 1
                     Else
-                        Kurs = Norsk.SisteTDelRegningNummer22(GLBPID, lRid, 0, RegnType, Norsk.RallavikNRefusion.Ref0)
+                        Kurs = Norsk.SisteTDelRegningNummer22(GLBPID, lRid, 0, RegnType, Norsk.OpusNRefusion.Ref0)
                         txtDeloppgjørNummer.Text = Kurs + 1
                     End If
             End Select
@@ -202,9 +202,9 @@ Partial Friend Class frmNOTrygdRegning
             If DirekteOppgjor = True Then
                 ' Velge journal poster for regningen/depokningen/dekningsgraden/stønaden
                 Select Case iDRType
-                    Case Norsk.RallavikNRefType14.IT_GIGp2010, _
-                        Norsk.RallavikNRefType14.IT_GIGp2014, _
-                        Norsk.RallavikNRefType14.IT_GIGp2016
+                    Case Norsk.OpusNRefType14.IT_GIGp2010, _
+                        Norsk.OpusNRefType14.IT_GIGp2014, _
+                        Norsk.OpusNRefType14.IT_GIGp2016
                         ' chkFrikort08 is indexed by RegnType, so a checkbox must exist at that
                         ' index.
                         If chkFrikort08(RegnType).Checked Then
@@ -225,9 +225,9 @@ Partial Friend Class frmNOTrygdRegning
             Else
                 ' Velge journal poster for regningen/depokningen/dekningsgraden/stønaden
                 Select Case iDRType
-                    Case Norsk.RallavikNRefType14.IT_GIGp2010, _
-                        Norsk.RallavikNRefType14.IT_GIGp2014, _
-                        Norsk.RallavikNRefType14.IT_GIGp2016
+                    Case Norsk.OpusNRefType14.IT_GIGp2010, _
+                        Norsk.OpusNRefType14.IT_GIGp2014, _
+                        Norsk.OpusNRefType14.IT_GIGp2016
                         If chkFrikort08(RegnType).Checked Then
                             ' Frikort regning
                             ' Brukes kun til å ta med informasjon om bruk av frikort
@@ -294,34 +294,34 @@ Partial Friend Class frmNOTrygdRegning
                 Select Case iDRType
                     Case 0 ' None
                         ' Gjøres ikke
-                    Case Norsk.RallavikNRefType14.IT_Forstegangregning, _
-                        Norsk.RallavikNRefType14.Ny_8_1_1, _
-                        Norsk.RallavikNRefType14.Ny_8_1_2, _
-                        Norsk.RallavikNRefType14.Ny_8_2_1, _
-                        Norsk.RallavikNRefType14.Ny_8_3_1, _
-                        Norsk.RallavikNRefType14.Ny_8_4_1, _
-                        Norsk.RallavikNRefType14.Ny_8_4_2, _
-                        Norsk.RallavikNRefType14.Ny_8_4_3, _
-                        Norsk.RallavikNRefType14.Ny_8_4_4, _
-                        Norsk.RallavikNRefType14.Ny_8_5_1, _
-                        Norsk.RallavikNRefType14.Ny_8_5_5, _
-                        Norsk.RallavikNRefType14.Ny_8_5_6, _
-                        Norsk.RallavikNRefType14.IT_GIGp2010, _
-                        Norsk.RallavikNRefType14.IT_GIGp2014, _
-                        Norsk.RallavikNRefType14.IT_GIGp2016, _
-                        Norsk.RallavikNRefType14.IT_GKbEp2014, _
-                        Norsk.RallavikNRefType14.IT_NotRefusjon, _
-                        Norsk.RallavikNRefType14.IT_FremtidigProp, _
-                        Norsk.RallavikNRefType14.IT_FremtidigProtese, _
-                        Norsk.RallavikNRefType14.IT_FremtidigTannregulering, _
-                        Norsk.RallavikNRefType14.IT_KorrektionForstegangregning, _
-                        Norsk.RallavikNRefType14.IT_KorrektionNyRegning, _
-                        Norsk.RallavikNRefType14.IT_Bidrag, _
-                        Norsk.RallavikNRefType14.IT_Bidragsberegning, _
-                        Norsk.RallavikNRefType14.IT_Bidragsvedtak, _
-                        Norsk.RallavikNRefType14.IT_StonadUtbetalt, _
-                        Norsk.RallavikNRefType14.IT_YrkesSkadeTrygdRegning_Krav, _
-                        Norsk.RallavikNRefType14.IT_YrkesSkadeTrygdRegning_Regning
+                    Case Norsk.OpusNRefType14.IT_Forstegangregning, _
+                        Norsk.OpusNRefType14.Ny_8_1_1, _
+                        Norsk.OpusNRefType14.Ny_8_1_2, _
+                        Norsk.OpusNRefType14.Ny_8_2_1, _
+                        Norsk.OpusNRefType14.Ny_8_3_1, _
+                        Norsk.OpusNRefType14.Ny_8_4_1, _
+                        Norsk.OpusNRefType14.Ny_8_4_2, _
+                        Norsk.OpusNRefType14.Ny_8_4_3, _
+                        Norsk.OpusNRefType14.Ny_8_4_4, _
+                        Norsk.OpusNRefType14.Ny_8_5_1, _
+                        Norsk.OpusNRefType14.Ny_8_5_5, _
+                        Norsk.OpusNRefType14.Ny_8_5_6, _
+                        Norsk.OpusNRefType14.IT_GIGp2010, _
+                        Norsk.OpusNRefType14.IT_GIGp2014, _
+                        Norsk.OpusNRefType14.IT_GIGp2016, _
+                        Norsk.OpusNRefType14.IT_GKbEp2014, _
+                        Norsk.OpusNRefType14.IT_NotRefusjon, _
+                        Norsk.OpusNRefType14.IT_FremtidigProp, _
+                        Norsk.OpusNRefType14.IT_FremtidigProtese, _
+                        Norsk.OpusNRefType14.IT_FremtidigTannregulering, _
+                        Norsk.OpusNRefType14.IT_KorrektionForstegangregning, _
+                        Norsk.OpusNRefType14.IT_KorrektionNyRegning, _
+                        Norsk.OpusNRefType14.IT_Bidrag, _
+                        Norsk.OpusNRefType14.IT_Bidragsberegning, _
+                        Norsk.OpusNRefType14.IT_Bidragsvedtak, _
+                        Norsk.OpusNRefType14.IT_StonadUtbetalt, _
+                        Norsk.OpusNRefType14.IT_YrkesSkadeTrygdRegning_Krav, _
+                        Norsk.OpusNRefType14.IT_YrkesSkadeTrygdRegning_Regning
 
                         arrGrid.ReDim(0, 0, 0, 12)
                         txtDiagnose.Text = DataKonv.IkkeNull(RC.Fields("PasDiagnose").Value)
@@ -361,8 +361,8 @@ Partial Friend Class frmNOTrygdRegning
                         End If
                         chkSluttOppgjor.Checked = CBool(RC.Fields("SluttRegning").Value)
 
-                    Case Norsk.RallavikNRefType14.IT_GTbFp2014, _
-                        Norsk.RallavikNRefType14.IT_GIGp2016
+                    Case Norsk.OpusNRefType14.IT_GTbFp2014, _
+                        Norsk.OpusNRefType14.IT_GIGp2016
                         ' Tillegg på dekningsgrad
 
                         arrGrid.ReDim(0, 0, 0, 12)
@@ -445,13 +445,13 @@ Partial Friend Class frmNOTrygdRegning
                         ' Outside direct settlement, Sykdomslistepunkt is kept only for a
                         ' first-time claim.
                         Select Case RegnType
-                            Case Norsk.RallavikNRefType14.IT_Forstegangregning
+                            Case Norsk.OpusNRefType14.IT_Forstegangregning
                                 txtSykdomslistepunkt.Text = BStr(RC.Fields("Sykdomslistepunkt").Value)
                             Case Else
                                 txtSykdomslistepunkt.Text = ""
                         End Select
                     End If
-                    If iDRType = Norsk.RallavikNRefType14.IT_Bidrag Then  ' Bidrag ved ekstremprotetikk
+                    If iDRType = Norsk.OpusNRefType14.IT_Bidrag Then  ' Bidrag ved ekstremprotetikk
                         frameYrke.Visible = True
                         txtYrkeTenner.Text = BStr(RC.Fields("Tenner").Value)
                         If IsDate(RC.Fields("Tilsagndato").Value) Then
@@ -640,7 +640,7 @@ Partial Friend Class frmNOTrygdRegning
                     ' At Ref50 the fee goes through Math.Round, which rounds halves to even, so
                     ' 412.5 becomes 412 and 413.5 becomes 414. Other refund classes keep the
                     ' decimals.
-                    If RC.Fields("Refusjon").Value = Norsk.RallavikNRefusion.Ref50 Then
+                    If RC.Fields("Refusjon").Value = Norsk.OpusNRefusion.Ref50 Then
                         Tot = System.Math.Round(DataKonv.IkkeNullTall(RC.Fields("FKHon2").Value))
                     Else
                         Tot = DataKonv.IkkeNullTall(RC.Fields("FKHon2").Value)
@@ -677,13 +677,13 @@ Partial Friend Class frmNOTrygdRegning
                         ' For GIGp2010 and GIGp2014, TakstIDRef 705, 706 and 707 carry no own
                         ' share here.
                         Select Case iDRType
-                            Case Norsk.RallavikNRefType14.IT_GIGp2010, _
-                                Norsk.RallavikNRefType14.IT_GIGp2014
+                            Case Norsk.OpusNRefType14.IT_GIGp2010, _
+                                Norsk.OpusNRefType14.IT_GIGp2014
                                 ' Bidrag ved ortodontibehandling
                                 If sTakstIDRef = "705" Or sTakstIDRef = "706" Or sTakstIDRef = "707" Then
                                     n = 0
                                 End If
-                            Case Norsk.RallavikNRefType14.IT_GIGp2016
+                            Case Norsk.OpusNRefType14.IT_GIGp2016
                                 ' Frikort regning og oppgjørs egenandel settes denne på linja til den dekningsgraden avtalen gjelder for
                                 n = 0
                             Case Else
@@ -711,9 +711,9 @@ Partial Friend Class frmNOTrygdRegning
 
 
                     Select Case iDRType
-                        Case Norsk.RallavikNRefType14.IT_GIGp2010, _
-                            Norsk.RallavikNRefType14.IT_GIGp2014, _
-                            Norsk.RallavikNRefType14.IT_GIGp2016
+                        Case Norsk.OpusNRefType14.IT_GIGp2010, _
+                            Norsk.OpusNRefType14.IT_GIGp2014, _
+                            Norsk.OpusNRefType14.IT_GIGp2016
                             ' For frikort orthodontic claims the coverage total takes the whole
                             ' fee (Tot) instead of the refund. On a new claim the free-card date
                             ' is filled only when m_FrikortDato is later than FromOADate(0). The
@@ -751,7 +751,7 @@ Partial Friend Class frmNOTrygdRegning
 
                     ' For IT_YrkesSkadeTrygdRegning_Krav, numeric tooth values above 0 are joined
                     ' with commas, so teeth 11 and 21 give "11,21".
-                    If iDRType = Norsk.RallavikNRefType14.IT_YrkesSkadeTrygdRegning_Krav Then  ' Yrkestilsagn
+                    If iDRType = Norsk.OpusNRefType14.IT_YrkesSkadeTrygdRegning_Krav Then  ' Yrkestilsagn
                         If BNum(RC.Fields("Tann").Value) > 0 Then
                             If i = 0 Then
                                 sTenner = RC.Fields("Tann").Value
@@ -767,9 +767,9 @@ Partial Friend Class frmNOTrygdRegning
 
                     Select Case iDRType
 
-                        Case Norsk.RallavikNRefType14.IT_GIGp2010, _
-                            Norsk.RallavikNRefType14.IT_GIGp2014, _
-                            Norsk.RallavikNRefType14.IT_GIGp2016
+                        Case Norsk.OpusNRefType14.IT_GIGp2010, _
+                            Norsk.OpusNRefType14.IT_GIGp2014, _
+                            Norsk.OpusNRefType14.IT_GIGp2016
 
                             Dim iKurs As Integer
                             If JOURNAL1.RateUsesNoOf(CInt(DataKonv.IkkeNullTall(RC.Fields("Kode").Value))) = True And DataKonv.IkkeNullTall(RC.Fields("CodeX").Value) > 1 Then
@@ -816,14 +816,14 @@ Partial Friend Class frmNOTrygdRegning
             Select Case iDRType
                 Case 0 ' None
                     '
-                Case Norsk.RallavikNRefType14.IT_GTbFp2014, _
-                    Norsk.RallavikNRefType14.IT_GKbEp2014, _
-                    Norsk.RallavikNRefType14.IT_GIGp2016, _
+                Case Norsk.OpusNRefType14.IT_GTbFp2014, _
+                    Norsk.OpusNRefType14.IT_GKbEp2014, _
+                    Norsk.OpusNRefType14.IT_GIGp2016, _
                     500
 
                     ' Gjøres ikke her
 
-                Case Norsk.RallavikNRefType14.IT_Bidrag
+                Case Norsk.OpusNRefType14.IT_Bidrag
 
 
                     ' - - Tilsagnsdatoen ligger på første journal-posten
@@ -872,7 +872,7 @@ Partial Friend Class frmNOTrygdRegning
 
         ' Grid columns are set up only for IS2022.
         Select Case InsuranceSystem
-            Case Norsk.RallavikNInsuranceSystem.IS2022
+            Case Norsk.OpusNInsuranceSystem.IS2022
                 IniGridCols13(RegnType)
         End Select
         ' FetchRowStyles = True makes the grid raise FetchRowStyle for each row it draws.
@@ -884,7 +884,7 @@ Partial Friend Class frmNOTrygdRegning
         TDBGrid.Rebind(True)
 
         Select Case InsuranceSystem
-            Case Norsk.RallavikNInsuranceSystem.IS2022
+            Case Norsk.OpusNInsuranceSystem.IS2022
                 ResizeGridCols13(CInt(RegnType))
         End Select
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

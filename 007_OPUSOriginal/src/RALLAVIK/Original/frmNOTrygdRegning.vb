@@ -3,11 +3,11 @@ Imports Microsoft.VisualBasic.Compatibility
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 
-Namespace Global.RALLAVIK.Original
+Namespace Global.OPUS.Original
 Partial Friend Class frmNOTrygdRegning
-    Inherits RALLAVIK.UI.General.frmBase
+    Inherits OPUS.UI.General.frmBase
 
-    Private Sub VisData24(ByVal RegnType As Long, ByVal InsuranceSystem As Norsk.RallavikNInsuranceSystem, Optional ByVal _Dato As String = "", Optional ByVal KeepIDC10 As Boolean = False)
+    Private Sub VisData24(ByVal RegnType As Long, ByVal InsuranceSystem As Norsk.OpusNInsuranceSystem, Optional ByVal _Dato As String = "", Optional ByVal KeepIDC10 As Boolean = False)
         Dim SQL As String = ""
         Dim sDebitering As String = ""
         Dim sProtID As String = ""
@@ -68,15 +68,15 @@ Partial Friend Class frmNOTrygdRegning
         If RegnID = 0 Then
 
             ' KOMBINERT FRIKORT 08
-            If RegnType = RallavikNRefType08.Kombinert Or RegnType = RallavikNRefType08.FrikortRef Then
+            If RegnType = OpusNRefType08.Kombinert Or RegnType = OpusNRefType08.FrikortRef Then
                 txtHPR.Text = GetCustomerHPRNumber(GetCustomerActorIDFromReferral)
             End If
 
             Select Case RegnType
-                Case RallavikNRefType08._0 ' 0 = Ikke bruk denne!
+                Case OpusNRefType08._0 ' 0 = Ikke bruk denne!
                     Exit Sub
 
-                Case RallavikNRefType08.Kombinert, RallavikNRefType08.RefusjonKjedeHoved, RallavikNRefType08.FrikortRef
+                Case OpusNRefType08.Kombinert, OpusNRefType08.RefusjonKjedeHoved, OpusNRefType08.FrikortRef
                     Me.arrGrid.ReDim(0, 0, 0, 12)
                     Dim rsScope As ADODB.Recordset
                     rsScope = New ADODB.Recordset
@@ -88,7 +88,7 @@ Partial Friend Class frmNOTrygdRegning
                         txtICD10.Text = BStr(rsScope.Fields("ICD10").Value)
                         txtDiagnose.Text = BStr(rsScope.Fields("Tekst").Value)
                     End If
-                    If RegnType = RallavikNRefType08.Kombinert Then
+                    If RegnType = OpusNRefType08.Kombinert Then
                         ' Legges til valgt dekningsgrad:
                         If lstDekningsgrad08.SelectedIndex > -1 Then
                             ' sProtID holds an extra Refusjon filter here. Later in the method it
@@ -100,7 +100,7 @@ Partial Friend Class frmNOTrygdRegning
                         If DirekteOppgjor Then
                             If lstDekningsgrad08.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case RallavikNInsuranceSystem.IS2024
+                                    Case OpusNInsuranceSystem.IS2024
                                         ' The next partial number is the last one plus 1, e.g. 3
                                         ' becomes 4. For systems other than IS2024, i stays 0, so
                                         ' the field shows 1.
@@ -111,14 +111,14 @@ Partial Friend Class frmNOTrygdRegning
                         Else
                             If lstDekningsgrad08.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case RallavikNInsuranceSystem.IS2024
+                                    Case OpusNInsuranceSystem.IS2024
                                         i = SisteTDelRegningNummer24(GLBPID, lRid, 0, RegnType, VB6.GetItemData(lstDekningsgrad08, lstDekningsgrad08.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = i + 1
                             End If
                         End If
                     End If
-                    If RegnType = RallavikNRefType08.FrikortRef Then
+                    If RegnType = OpusNRefType08.FrikortRef Then
                         If lstDekningsgrad08F.SelectedIndex > -1 Then
                             If VB6.GetItemData(lstDekningsgrad08F, lstDekningsgrad08F.SelectedIndex) = 100 Then
                                 ' A coverage item of 100 selects only lines with ForhojdErs set.
@@ -132,7 +132,7 @@ Partial Friend Class frmNOTrygdRegning
                         If DirekteOppgjor Then
                             If lstDekningsgrad08F.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case RallavikNInsuranceSystem.IS2024
+                                    Case OpusNInsuranceSystem.IS2024
                                         i = SisteTDelOppgjorNummer24(GLBPID, lRid, 0, RegnType, VB6.GetItemData(lstDekningsgrad08F, lstDekningsgrad08F.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = i + 1
@@ -140,7 +140,7 @@ Partial Friend Class frmNOTrygdRegning
                         Else
                             If lstDekningsgrad08F.SelectedIndex > -1 Then
                                 Select Case InsuranceSystem
-                                    Case RallavikNInsuranceSystem.IS2024
+                                    Case OpusNInsuranceSystem.IS2024
                                         i = SisteTDelRegningNummer24(GLBPID, lRid, 0, RegnType, VB6.GetItemData(lstDekningsgrad08F, lstDekningsgrad08F.SelectedIndex))
                                 End Select
                                 txtDeloppgjørNummer.Text = i + 1
@@ -148,19 +148,19 @@ Partial Friend Class frmNOTrygdRegning
                         End If
                     End If
 
-                    If RegnType = RallavikNRefType08.RefusjonKjedeHoved Then
+                    If RegnType = OpusNRefType08.RefusjonKjedeHoved Then
                         If DirekteOppgjor Then
                             Select Case InsuranceSystem
-                                Case RallavikNInsuranceSystem.IS2024
+                                Case OpusNInsuranceSystem.IS2024
                                     ' RefusjonKjedeHoved always numbers against Ref0, whatever
                                     ' coverage item is selected.
-                                    i = SisteTDelOppgjorNummer24(GLBPID, lRid, 0, RegnType, RallavikNRefusion.Ref0)
+                                    i = SisteTDelOppgjorNummer24(GLBPID, lRid, 0, RegnType, OpusNRefusion.Ref0)
                             End Select
                             txtDeloppgjørNummer.Text = i + 1
                         Else
                             Select Case InsuranceSystem
-                                Case RallavikNInsuranceSystem.IS2024
-                                    i = SisteTDelRegningNummer24(GLBPID, lRid, 0, RegnType, RallavikNRefusion.Ref0)
+                                Case OpusNInsuranceSystem.IS2024
+                                    i = SisteTDelRegningNummer24(GLBPID, lRid, 0, RegnType, OpusNRefusion.Ref0)
                             End Select
                             txtDeloppgjørNummer.Text = i + 1
                         End If
@@ -176,10 +176,10 @@ Partial Friend Class frmNOTrygdRegning
                     If DirekteOppgjor Then
                         ' Unlike the branches above, this numbering runs for every insurance
                         ' system.
-                        i = SisteTDelOppgjorNummer24(GLBPID, lRid, 0, RegnType, RallavikNRefusion.Ref0)
+                        i = SisteTDelOppgjorNummer24(GLBPID, lRid, 0, RegnType, OpusNRefusion.Ref0)
                         txtDeloppgjørNummer.Text = i + 1
                     Else
-                        i = SisteTDelRegningNummer24(GLBPID, lRid, 0, RegnType, RallavikNRefusion.Ref0)
+                        i = SisteTDelRegningNummer24(GLBPID, lRid, 0, RegnType, OpusNRefusion.Ref0)
                         txtDeloppgjørNummer.Text = i + 1
                     End If
             End Select
@@ -189,7 +189,7 @@ Partial Friend Class frmNOTrygdRegning
                 ' Debitering picks which lines qualify. For direct settlement: 'F' with FKHon when
                 ' the card is checked, else 'D'. Otherwise: 'F' with FKHon1, or lines not yet
                 ' debited (NULL or empty). UseFrikort is set only on the direct path.
-                If RegnType = RallavikNRefType08.Bidrag Or RegnType = RallavikNRefType08.Egen Or RegnType = RallavikNRefType08.Private Or RegnType = RallavikNRefType08.FrikortRef Then
+                If RegnType = OpusNRefType08.Bidrag Or RegnType = OpusNRefType08.Egen Or RegnType = OpusNRefType08.Private Or RegnType = OpusNRefType08.FrikortRef Then
                     ' chkFrikort08 is indexed by the RegnType value, so each of these four types
                     ' needs a matching element.
                     If chkFrikort08(RegnType).Checked Then
@@ -204,7 +204,7 @@ Partial Friend Class frmNOTrygdRegning
                     UseFrikort = False
                 End If
             Else
-                If RegnType = RallavikNRefType08.Bidrag Or RegnType = RallavikNRefType08.Egen Or RegnType = RallavikNRefType08.Private Or RegnType = RallavikNRefType08.FrikortRef Then
+                If RegnType = OpusNRefType08.Bidrag Or RegnType = OpusNRefType08.Egen Or RegnType = OpusNRefType08.Private Or RegnType = OpusNRefType08.FrikortRef Then
                     If chkFrikort08(RegnType).Checked Then
                         sDebitering = " AND (Debitering IN ('F') AND NOT FKHon1 IS NULL)"
                     Else
@@ -271,14 +271,14 @@ Partial Friend Class frmNOTrygdRegning
             If Not rs2.EOF Then
                 lTVRID = IkkeNullTall(rs2.Fields("ID").Value)
                 Select Case RegnType
-                    Case RallavikNRefType08._0
+                    Case OpusNRefType08._0
                         Exit Sub
 
-                    Case RallavikNRefType08.Stonad, RallavikNRefType08.Bidrag, RallavikNRefType08.EROppsummering, RallavikNRefType08.EgenRegning, _
-                            RallavikNRefType08.Yrkesskadetrygd, _
-                            RallavikNRefType08.FrikortRef, RallavikNRefType08.EgenandelRef, RallavikNRefType08.Egen, _
-                            RallavikNRefType08.Times, RallavikNRefType08.Private, _
-                            RallavikNRefType08.OrtodontiStonad, RallavikNRefType08.OrtodontiBidrag, RallavikNRefType08.OrtodontiPrivat, RallavikNRefType08.RefusjonKjedeHoved, RallavikNRefType08.RefusjonKjedeDetalj, RallavikNRefType08.StonadEFY, RallavikNRefType08.BidragEFY
+                    Case OpusNRefType08.Stonad, OpusNRefType08.Bidrag, OpusNRefType08.EROppsummering, OpusNRefType08.EgenRegning, _
+                            OpusNRefType08.Yrkesskadetrygd, _
+                            OpusNRefType08.FrikortRef, OpusNRefType08.EgenandelRef, OpusNRefType08.Egen, _
+                            OpusNRefType08.Times, OpusNRefType08.Private, _
+                            OpusNRefType08.OrtodontiStonad, OpusNRefType08.OrtodontiBidrag, OpusNRefType08.OrtodontiPrivat, OpusNRefType08.RefusjonKjedeHoved, OpusNRefType08.RefusjonKjedeDetalj, OpusNRefType08.StonadEFY, OpusNRefType08.BidragEFY
 
                         Me.arrGrid.ReDim(0, 0, 0, 12)
                         txtDiagnose.Text = IkkeNull(rs2.Fields("PasDiagnose").Value)
@@ -309,7 +309,7 @@ Partial Friend Class frmNOTrygdRegning
                         If IsDate(rs2.Fields("DelOppgjorTidlDato").Value) Then cboDatoForrigeDeloppgjør.Value = rs2.Fields("DelOppgjorTidlDato").Value
                         chkSluttOppgjor.Checked = rs2.Fields("SluttRegning").Value
 
-                    Case RallavikNRefType08.Kombinert
+                    Case OpusNRefType08.Kombinert
                         Me.arrGrid.ReDim(0, 0, 0, 12)
                         sProtID = IkkeNull(rs2.Fields("DelOppgjorNr").Value)
                         txtDeloppgjørNummer.Text = sProtID
@@ -374,7 +374,7 @@ Partial Friend Class frmNOTrygdRegning
                             End If
                         Next i
                     Else
-                        If RegnType = RallavikNRefType08.Times Then
+                        If RegnType = OpusNRefType08.Times Then
                             txtSykdomslistepunkt.Text = BStr(rs2.Fields("Sykdomslistepunkt").Value)
 
                         Else
@@ -383,7 +383,7 @@ Partial Friend Class frmNOTrygdRegning
                         End If
                     End If
 
-                    If RegnType = RallavikNRefType08.Yrkesskadetrygd Then
+                    If RegnType = OpusNRefType08.Yrkesskadetrygd Then
                         frameYrke.Visible = True
                         txtYrkeTenner.Text = BStr(rs2.Fields("Tenner").Value)
                         If IsDate(rs2.Fields("Tilsagndato").Value) Then cboYrkeVedtakDato.Value = rs2.Fields("Tilsagndato").Value
@@ -553,7 +553,7 @@ Partial Friend Class frmNOTrygdRegning
                     End If
 
                     ' Til å begynne med tar vi utgangspunkt i kassens egenandel:
-                    If rs.Fields("Refusjon").Value = RallavikNRefusion.Ref50 Then
+                    If rs.Fields("Refusjon").Value = OpusNRefusion.Ref50 Then
                         If sTakst.ToUpper() = "NPE1".ToUpper() Then
                             dHon = IkkeNullTall(rs.Fields("FKHon2").Value)
                         Else
@@ -574,7 +574,7 @@ Partial Friend Class frmNOTrygdRegning
                     ' (rounded as above, except NPE1) minus the refund. Example: fee 850, refund
                     ' 600 gives 250. All other types get 0 and leave column 11 empty.
                     If Not IsFrikortRef24(RegnType, "") Then ' Ikke frikortregning: - Bruker standard egenandelsberegning:
-                        If RegnType = RallavikNRefType08.Bidrag Then
+                        If RegnType = OpusNRefType08.Bidrag Then
                             If sTakst.ToUpper() = "NPE1".ToUpper() Then
                                 nTKEgen = dHon - nTKFraRef
                             Else
@@ -604,7 +604,7 @@ Partial Friend Class frmNOTrygdRegning
                         Select Case RegnType
                             ' For Egen and Private, takst 705, 706 and 707 never count toward the
                             ' patient share. For FrikortRef the share is always zero.
-                            Case RallavikNRefType08.Egen, RallavikNRefType08.Private
+                            Case OpusNRefType08.Egen, OpusNRefType08.Private
                                 If sTakst = "705" _
                                     Or sTakst = "706" _
                                     Or sTakst = "707" _
@@ -612,7 +612,7 @@ Partial Friend Class frmNOTrygdRegning
                                     ' Legeerklæringer, gjennomslagspapir osv HVM skal ikke være med i egenandelsberegningen:
                                     nTKEgen = 0
                                 End If
-                            Case RallavikNRefType08.FrikortRef
+                            Case OpusNRefType08.FrikortRef
                                 nTKEgen = 0
                         End Select
 
@@ -639,7 +639,7 @@ Partial Friend Class frmNOTrygdRegning
                     ' each included line, not its refund. On a new claim it also fills the card
                     ' date and office from m_FrikortDato, but only when that date is later than
                     ' the OLE zero date.
-                    If RegnType = RallavikNRefType08.Bidrag Or RegnType = RallavikNRefType08.Egen Or RegnType = RallavikNRefType08.Private Or RegnType = RallavikNRefType08.FrikortRef Then
+                    If RegnType = OpusNRefType08.Bidrag Or RegnType = OpusNRefType08.Egen Or RegnType = OpusNRefType08.Private Or RegnType = OpusNRefType08.FrikortRef Then
                         If chkFrikort08(RegnType).Checked Then
                             If RegnID = 0 Then
                                 If m_FrikortDato > Date.FromOADate(0) Then
@@ -667,7 +667,7 @@ Partial Friend Class frmNOTrygdRegning
                         End If
                     End If
 
-                    If RegnType = RallavikNRefType08.Yrkesskadetrygd Then 'YRKESSKADE
+                    If RegnType = OpusNRefType08.Yrkesskadetrygd Then 'YRKESSKADE
                         ' Only numeric tooth values above 0 are joined, comma-separated, in line
                         ' order.
                         If BNum(rs.Fields("Tann").Value) > 0 Then
@@ -686,7 +686,7 @@ Partial Friend Class frmNOTrygdRegning
                     ' RefHon) times the count. Example: CodeX 3, RefBel 500, RefHon 300 gives a
                     ' limit of 600, and then the share is (FKHon2 - FKHon) * 3. FKHon is used here
                     ' whether or not the settlement is direct.
-                    If RegnType = RallavikNRefType08.Bidrag Or RegnType = RallavikNRefType08.Egen Or RegnType = RallavikNRefType08.Private Or RegnType = RallavikNRefType08.FrikortRef Then ' @20171118 Mangel på oppdatering av Baner..sats OG Resten
+                    If RegnType = OpusNRefType08.Bidrag Or RegnType = OpusNRefType08.Egen Or RegnType = OpusNRefType08.Private Or RegnType = OpusNRefType08.FrikortRef Then ' @20171118 Mangel på oppdatering av Baner..sats OG Resten
                         If RateUsesNoOf(IkkeNullTall(rs.Fields("Kode").Value)) And IkkeNullTall(rs.Fields("CodeX").Value) > 1 Then
                             ' The count comes from CodeX only when the rate uses a number of items
                             ' and CodeX is above 1. Otherwise it is 1, so the limit is never
@@ -720,7 +720,7 @@ Partial Friend Class frmNOTrygdRegning
             txtSum2.Text = m_Hon
             txtSum4.Text = m_Egen
             Select Case RegnType
-                Case RallavikNRefType08.Yrkesskadetrygd
+                Case OpusNRefType08.Yrkesskadetrygd
                     If RegnID = 0 Then
                         frameYrke.Visible = True
                         ' Passing False gives the main approval date and passing True gives the
@@ -756,7 +756,7 @@ Partial Friend Class frmNOTrygdRegning
         cnMain.Close()
         cnMain = Nothing
         Select Case InsuranceSystem
-            Case RallavikNInsuranceSystem.IS2024
+            Case OpusNInsuranceSystem.IS2024
                 ' Columns are set up before binding and resized after Rebind, and only for IS2024.
                 IniGridCols13(RegnType)
         End Select
@@ -767,7 +767,7 @@ Partial Friend Class frmNOTrygdRegning
         TDBGrid.Rebind(True)
 
         Select Case InsuranceSystem
-            Case RallavikNInsuranceSystem.IS2024
+            Case OpusNInsuranceSystem.IS2024
                 ResizeGridCols13(RegnType)
         End Select
         Cursor.Current = Cursors.Default

@@ -78,6 +78,13 @@ namespace OPUS.Data.Main
         Trygdekontor = SocialInsuranceOffice,
         // 056's archive list offers the specialist and hygienist customers under these names (EnumActorType).
         Speciality = SpecialistCustomer,
-        DentalHygienist = DentalHygienistCustomer
+        DentalHygienist = DentalHygienistCustomer,
+        // 007's frmNOTrygdRegning searches the NAV office of the patient's exemption card (txtEgenandelTK, read as the office
+        // customer) and the orthodontic specialist (btGetSpecialistHpr) under these names (s8-norsk).
+        Firmakasse = SocialInsuranceOffice,
+        Orthodontist = SpecialistCustomer,
+        // 007's frmNOTrygdSoknad searches the previous dentist (cmdForrigeTannlege) under this name, as frmNOTrygdRegning
+        // does under Tannlege.
+        PRACTITIONER = Dentist
     }
 }

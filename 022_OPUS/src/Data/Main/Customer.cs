@@ -57,6 +57,13 @@ namespace OPUS.Data.Main
         /// <summary>
         /// True once the RegQuitted column holds any value, whatever the date.
         /// </summary>
+        // 007's frmNOTrygdRegning (GetEeaBannerLines) reads whether the active customer has a D number (s8-norsk): the
+        // row's HasDNumber, as Patient reads it.
+        public bool HasDNumber
+        {
+            get { return drActor != null && OpusConvertDBNull.NullToBool(drActor["HasDNumber"]); }
+        }
+
         public bool HasQuitted
         {
             get
