@@ -60,6 +60,7 @@ ErrorHandler:
 
     ' s7-c: GetPaymentSurveyForm and GetTurnOverSurveyForm2 stand in Service.Screens.vb again (frmPaymentView and frmOmsetn2 build).
     ' s7-c: frmOmsetn and Utestående build now, but not their constructors (frmOmsetn.Waiting.vb: Entity.BILLING, Permission.SEARCH_MASTER_LICENSE, SettingType.SYSTEM and its SetPermissions' rights stand nowhere; Utest_ende.Waiting.vb: SetPermissions' Entity.Order, Permission.ItemApprove/ItemApprove_Link), and frmOmsetn's data load HentData stands nowhere: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient wait for those. (s7-T: they build now and stand in Service.vb.)
+    ' s8-norsk: the IA prints PrintIA050612/050614/050618/050620/050622/050622_09/050622_10 stand in Service.vb again (Norsk's prints build).
 
     ''' <summary>
     ''' Wrapper over RollBackTVR, with the arguments passed in the same order.
