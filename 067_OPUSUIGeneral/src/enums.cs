@@ -289,7 +289,16 @@ namespace OPUS.UI.General
 		// 055's frmAppointments prints the appointment list as a plain report (A4_PORTRAIT) and the patient's appointment
 		// cards on the card's profile (A4_RECEIPT), as frmBooking and frmScheduler print the same card.
 		A4_PORTRAIT = Standard,
-		A4_RECEIPT = AppmtCard
+		A4_RECEIPT = AppmtCard,
+		// 007's Norsk claim prints of the other years (s8-norsk) pass these: the claim forms (NAV 05-06.12 and 05-06.20,
+		// Del I/II) print on the claim form type, as their siblings SkrivNoTrygdSkjema17/18 do; the bills and collective
+		// claims (NAV 05-06.14/.16/.18/.22) as a plain report, the Standard profile, as SkrivNoSamleregning20/21 do.
+		SELECTED_PAGE = Trygdeskjema, LabelPrint = Trygdeskjema, ptPrint = Trygdeskjema, PRINTER_AUTO_END_DOCKED = Trygdeskjema,
+		Rasterize_Trygdeskjema = Trygdeskjema, CheckSilentSet = Trygdeskjema, CustomerPrint = Trygdeskjema, Copy = Trygdeskjema,
+		Original = Standard, Privat = Standard, SamleregningAuto = Standard, ptPDFexport = Standard, WHTextFile = Standard,
+		pyDirectly = Standard, Main = Standard, Samleregning = Standard, FileAndAutomation = Standard, PrintReport = Standard,
+		eRepGeneral_Side_start = Standard, PrintWithPrinterSetupLetter = Standard, RapportPrint = Standard, Download = Standard,
+		ExportAndPrint = Standard
 	}
 
 	/// <summary>

@@ -87,6 +87,13 @@ namespace OPUS.Data.Main
         Klinisk_avdeling = 62,
         Fagperson = 63,
         // 007's frmTrygdRef (s8) searches the insurance office among every actor (patients and suppliers): Any.
-        PatientPatientAndSupplier = Any
+        PatientPatientAndSupplier = Any,
+        // 007's frmNOTrygdRegning searches the NAV office of the patient's exemption card (txtEgenandelTK, read as the office
+        // customer) and the orthodontic specialist (btGetSpecialistHpr) under these names (s8-norsk).
+        Firmakasse = SocialInsuranceOffice,
+        Orthodontist = SpecialistCustomer,
+        // 007's frmNOTrygdSoknad searches the previous dentist (cmdForrigeTannlege) under this name, as frmNOTrygdRegning
+        // does under Tannlege.
+        PRACTITIONER = Dentist
     }
 }
