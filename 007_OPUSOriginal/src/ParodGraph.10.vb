@@ -190,4 +190,305 @@ MarkTooth_Error:
         RaiseEvent MouseDown(Me, New MouseDownEventArgs(button, shift, x + PixelsToTwipsX(Me.Label1.Left), y + PixelsToTwipsX(Me.Label1.Top)))
     End Sub
 
+
+    Private Sub PaintToothNumber(ByVal intToothNr As Short, ByVal strToothNr As String, ByVal sngX As Single, ByVal sngY As Single)
+
+        On Error GoTo PaintToothNumber_Error
+
+        ' Runs before objCurrentTooth is read below.
+        CheckIfCurrentStillExists()
+        Dim centerString As Single
+        Select Case TypeOfBarChartDesgin
+
+            Case EnumTypeOfBarChartDesgin.old, EnumTypeOfBarChartDesgin.standard
+                With picParod
+                    ' Centres the number in the tooth. Example: X 1000, tooth width 600, textWidth
+                    ' 200 gives 1000 + 300 - 100 = 1200.
+                    centerString = ((sngToothWidth / 2) + sngX) - (textWidth / 2)
+                    ' The current tooth is drawn bold in the active colour, except while PLI or GI
+                    ' is entered, where the quarter-cell cursor marks the position instead.
+                    If intToothNr = objCurrentTooth.intCToothNr And objCurrentTooth.intCExamineType <> EnumExamine.opExPLI And objCurrentTooth.intCExamineType <> EnumExamine.opExGI Then
+                        ' The background is filled first so the new number covers whatever was
+                        ' drawn there before.
+                        DrawParodRectangleFilled(sngX, sngY, sngX + sngToothWidth, sngY + textHeight, ColorTranslator.FromOle(CInt(BarChartBackColour)))
+                        DrawParodString(strToothNr, New Font(.Font.FontFamily, .Font.Size, FontStyle.Bold), ColorTranslator.FromOle(CInt(constStrActiveColour)), centerString, sngY)
+                    Else
+                        DrawParodRectangleFilled(sngX, sngY, sngX + sngToothWidth, sngY + textHeight, ColorTranslator.FromOle(CInt(BarChartBackColour)))
+                        DrawParodString(strToothNr, .Font, ColorTranslator.FromOle(CInt(BarChartTextColour)), centerString, sngY)
+                    End If
+                End With
+            Case EnumTypeOfBarChartDesgin.PdOnly, EnumTypeOfBarChartDesgin.BoP
+                With picParod
+                    ' Centres a block 1.5 text widths wide. Example: X 1000, width 600, textWidth
+                    ' 200 gives (600 - 300) / 2 + 1000 = 1150.
+                    centerString = ((sngToothWidth - (textWidth * 1.5)) / 2) + sngX
+                    If intToothNr = objCurrentTooth.intCToothNr And objCurrentTooth.intCExamineType <> EnumExamine.opExPLI And objCurrentTooth.intCExamineType <> EnumExamine.opExGI Then
+                        DrawParodRectangleFilled(sngX, sngY, sngX + sngToothWidth, sngY + textHeight, ColorTranslator.FromOle(CInt(BarChartBackColour)))
+                        DrawParodString(strToothNr, New Font(.Font.FontFamily, .Font.Size, FontStyle.Bold), ColorTranslator.FromOle(CInt(constStrActiveColour)), centerString, sngY)
+                    Else
+                        DrawParodRectangleFilled(sngX, sngY, sngX + sngToothWidth, sngY + textHeight, ColorTranslator.FromOle(CInt(BarChartBackColour)))
+                        DrawParodString(strToothNr, .Font, ColorTranslator.FromOle(CInt(BarChartTextColour)), centerString, sngY)
+                    End If
+                End With
+        End Select
+        ' Called for every tooth. MarkTooth itself acts only on the current one.
+        MarkTooth(intToothNr, strToothNr, sngX, sngY)
+        Exit Sub
+
+PaintToothNumber_Error:
+        ' On any error the event is raised and the method returns, so the rest of this drawing,
+        ' including MarkTooth, is skipped.
+        RaiseEvent ActiveXControlError(Me, New OPUS.Original.ParodGraph.ActiveXControlErrorEventArgs("ParodGraphCtrl2", "PaintToothNumber", Err()))
+
+    End Sub
+
+    Public Sub PrintToothText(ByRef varArrayToothNames() As String)
+        ' in dieser Prozedur wird der Text bzw. das Bitmap periodontologischer Werte in den Graph eingetragen
+        ' diese werden mittels globaler Variablen incl. dem aktuellen Cursorstatus an diese Prozedur weitergegeben !!!
+        On Error GoTo PrintToothText_Error
+
+        Dim intArrayColumn As Short, intToothNr As Short
+        Dim Examine As EnumExamine
+        Dim sngX1Twips As Single, sngX2Twips As Single, sngX3Twips As Single, sngX4Twips As Single
+        Dim sngY1Twips As Single, sngY2Twips As Single
+        Dim intToothRow As Short
+        Dim sngToothLeftX As Single
+        Dim sngToothTextStartX As Single
+        ' A local copy shadowing the field of the same name. All scale and label text uses this
+        ' family at a fixed 9 points.
+        Dim strFontFamily As String = Me.strFontFamily
+        Dim FontSize As Single = 9
+        Dim sngRawToothTextStartY As Single
+        Dim sngRawPLIGITextHeight As Single
+
+        CheckIfCurrentStillExists()
+        Dim myRWKToothsIterator As System.Collections.IEnumerator = objGraphicTeeth.GetEnumerator()
+        Dim myRWKToothIterator As System.Collections.IEnumerator
+        Dim myCoordinatesIterator As System.Collections.IEnumerator
+        Dim i As Short
+
+        Do While myRWKToothsIterator.MoveNext
+            Me.objGraphicToothRow = CType(myRWKToothsIterator.Current, OPUS.Original.clsGraphicToothRow)
+            ' ArrayColumn
+            intArrayColumn = 1
+            intToothRow = Me.objGraphicToothRow.ToothRow
+            myRWKToothIterator = objGraphicToothRow.GetEnumerator
+
+            Do While myRWKToothIterator.MoveNext
+                Me.objGraphicTooth = CType(myRWKToothIterator.Current, OPUS.Original.clsGraphicTooth)
+                ' Test f die Textausgabe
+                intToothNr = Me.objGraphicTooth.ToothNumber
+                sngToothLeftX = Me.objGraphicTooth.ToothBeginX
+
+                myCoordinatesIterator = objGraphicTooth.GetEnumerator
+                Do While myCoordinatesIterator.MoveNext
+                    Me.objCoordinates = CType(myCoordinatesIterator.Current, OPUS.Original.clsCoordinates)
+                    ' Advanced invasion coordinates are skipped here entirely, so they get neither
+                    ' tooth numbers nor labels.
+                    If Me.objCoordinates.ExamineType <> EnumExamine.opExAdvInv Then
+                        With objCoordinates
+                            sngX1Twips = .x1
+                            sngX2Twips = .x2
+                            sngX3Twips = .x3
+                            sngX4Twips = .x4
+                            sngY1Twips = .y1
+                            sngY2Twips = .y2
+                            Examine = .ExamineType
+                        End With
+                        With picParod
+                            'Nur die Taschen für den Drucker eintragen. Da mit der Phone auch Werte schon eingetragen werden, die noch nicht im Drucker sind.
+                            If Examine = EnumExamine.opExPocket AndAlso (objGraphicTooth.Status = ToothStatus.opPresentAndOk Or _
+                                                                         objGraphicTooth.Status = ToothStatus.opMissingOrExtractedToday Or _
+                                                                         objGraphicTooth.Status = ToothStatus.opMissingOrExtractedPreviously Or _
+                                                                         objGraphicTooth.Status = ToothStatus.opTooth) Then
+                                If intToothRow = 1 Then
+                                    PaintToothNumber(objGraphicTooth.ToothNumber, objGraphicTooth.ToothName, sngToothLeftX, sngToothNrY(0))
+                                ElseIf intToothRow = 4 Then
+                                    PaintToothNumber(objGraphicTooth.ToothNumber, objGraphicTooth.ToothName, sngToothLeftX, sngToothNrY(1))
+                                End If
+                            End If
+
+                            ' intArrayColumn restarts at 1 for every row. Labels appear only
+                            ' beside the first tooth (left) and the 16th tooth (right). A row with
+                            ' fewer than 16 teeth gets no right-hand labels.
+                            If intArrayColumn = 1 Or intArrayColumn = 16 Then
+                                If intArrayColumn <> 1 Then
+                                    'rechts
+                                    sngToothTextStartX = sngToothLeftX + sngToothWidth + 65
+                                Else
+                                    'links
+                                    sngToothTextStartX = sngToothLeftX - 125
+                                End If
+                                Select Case Examine
+                                    Case EnumExamine.opExPocket
+                                        If intToothRow = 1 OrElse intToothRow = 2 Then
+                                            If intToothRow = 1 Then
+                                                ' ToothGraph gives pixels, and they are converted to
+                                                ' twips to match the other coordinates. Subtracting
+                                                ' textHeight / 1.5 lifts the text so it sits around
+                                                ' the gum line rather than below it.
+                                                sngRawToothTextStartY = Microsoft.VisualBasic.Compatibility.VB6.PixelsToTwipsY(Me._toothGraphUpperJaw.UpperGumLevelY) - textHeight / 1.5
+                                            Else
+                                                sngRawToothTextStartY = Microsoft.VisualBasic.Compatibility.VB6.PixelsToTwipsY(Me._toothGraphUpperJaw.LowerGumLevelY) - textHeight / 1.5
+                                            End If
+                                            sngRawPLIGITextHeight = Microsoft.VisualBasic.Compatibility.VB6.PixelsToTwipsY(Me._toothGraphUpperJaw.YOneMmInPixels)
+
+                                        Else
+                                            If intToothRow = 3 Then
+                                                sngRawToothTextStartY = Microsoft.VisualBasic.Compatibility.VB6.PixelsToTwipsY(Me._toothGraphLowerJaw.UpperGumLevelY) - textHeight / 1.5
+                                            Else
+                                                sngRawToothTextStartY = Microsoft.VisualBasic.Compatibility.VB6.PixelsToTwipsY(Me._toothGraphLowerJaw.LowerGumLevelY) - textHeight / 1.5
+                                            End If
+                                            sngRawPLIGITextHeight = Microsoft.VisualBasic.Compatibility.VB6.PixelsToTwipsY(Me._toothGraphLowerJaw.YOneMmInPixels)
+                                        End If
+                                        Dim ausrichtungMs12_34 As Integer
+                                        ' Upper-jaw rows (1, 2) count the scale upward from the
+                                        ' gum line and lower-jaw rows (3, 4) count downward.
+                                        ' Example: start 2000, 1 mm = 60 twips, value 6, upper row
+                                        ' gives 2000 - 360 = 1640.
+                                        If intToothRow = 1 OrElse intToothRow = 2 Then
+                                            ' Ms 12 34
+                                            ausrichtungMs12_34 = -1
+                                        Else
+                                            ausrichtungMs12_34 = 1
+                                        End If
+                                        Dim HalfSizeArray() As Integer
+                                        If HalfSize Then
+                                            ' In half-size mode the scale is labelled every 2 mm
+                                            ' up to 12. Otherwise only 6 and 12 are labelled.
+                                            HalfSizeArray = New Integer() {2, 4, 6, 8, 10, 12}
+                                        Else
+                                            HalfSizeArray = New Integer() {6, 12}
+                                        End If
+                                        If intArrayColumn = 1 Then
+                                            For Each intToothNo As Integer In HalfSizeArray
+                                                'Tiefe wo die Zahl eingetragen wird
+                                                If intToothNo < 10 Then
+                                                    'Bei einziffern Zahlen soll die Zahl selbst mehr nach rechts geruckt werden
+                                                    DrawParodString(CStr(intToothNo), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), CSng(sngToothTextStartX - textWidth / 1.5), sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
+                                                Else
+                                                    ' Two-digit values are moved left by the full
+                                                    ' textWidth. Single-digit ones are moved by
+                                                    ' textWidth / 1.5, which is textWidth / 3 less.
+                                                    ' Example: textWidth 300 gives 300 versus 200.
+                                                    DrawParodString(CStr(intToothNo), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
+                                                End If
+                                            Next
+                                        Else
+                                            For Each intToothNo As Integer In HalfSizeArray
+                                                If intToothNo < 10 Then
+                                                    'Bei einziffern Zahlen soll die Zahl selbst mehr nach rechts geruckt werden
+                                                    DrawParodString(CStr(intToothNo), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX + CSng(textWidth / 3), sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
+                                                Else
+                                                    DrawParodString(CStr(intToothNo), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngRawToothTextStartY + ausrichtungMs12_34 * (sngRawPLIGITextHeight * intToothNo))
+                                                End If
+                                            Next
+                                        End If
+                                        'Die oberste Zahl eintragen.
+                                        If intArrayColumn = 1 Then
+                                            ' ScaleStart is written at the gum line itself, with
+                                            ' no depth offset.
+                                            DrawParodString(CType(ScaleStart, String), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), CSng(sngToothTextStartX - textWidth / 1.5), sngRawToothTextStartY)
+                                        Else
+                                            DrawParodString(CType(ScaleStart, String), New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX + CSng(textWidth / 3), sngRawToothTextStartY)
+                                        End If
+                                    Case EnumExamine.opExPLI
+                                        ' Same precedence as in MarkTooth: (HalfSize And UpperJaw)
+                                        ' Or Not HalfSize. The PLI and GI labels are written once,
+                                        ' at the first column only.
+                                        If intArrayColumn = 1 AndAlso (HalfSize = True And UpperJaw = True Or HalfSize = False) Then
+                                            ' The PLI label sits 500 twips left of the cell and
+                                            ' the GI label sits 250 twips right of it. Both are
+                                            ' placed one quarter of the cell height below its top.
+                                            DrawParodString(PLI, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngX1Twips - 500, ((sngY2Twips - sngY1Twips) / 4) + sngY1Twips)
+                                        End If
+                                    Case EnumExamine.opExGI
+                                        If intArrayColumn = 1 AndAlso (HalfSize = True And UpperJaw = True Or HalfSize = False) Then
+                                            DrawParodString(GI, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngX2Twips + 250, ((sngY2Twips - sngY1Twips) / 4) + sngY1Twips)
+                                        End If
+                                End Select
+                                ' This Select runs independently of the first one. The row names
+                                ' go at the top of the coordinate's cell, and in the left column
+                                ' they are moved left by textWidth.
+                                Select Case Examine
+                                    Case EnumExamine.opExPlaque
+                                        If intArrayColumn = 1 Then
+                                            DrawParodString(Plaque, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                        Else
+                                            DrawParodString(Plaque, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                        End If
+                                    Case EnumExamine.opExBleeding
+                                        If intArrayColumn = 1 Then
+                                            DrawParodString(Bleeding, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                        Else
+                                            DrawParodString(Bleeding, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                        End If
+                                    Case EnumExamine.opExRet
+                                        If intArrayColumn = 1 Then
+                                            DrawParodString(Ret, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                        Else
+                                            DrawParodString(Ret, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                        End If
+                                    Case EnumExamine.opExInv
+                                        If intArrayColumn = 1 Then
+                                            DrawParodString(Inv, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                        Else
+                                            DrawParodString(Inv, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                        End If
+                                    Case EnumExamine.opExMob
+                                        If intArrayColumn = 1 Then
+                                            DrawParodString(Mob, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                        Else
+                                            DrawParodString(Mob, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                        End If
+                                    Case EnumExamine.opExSubCalculus
+                                        If intArrayColumn = 1 Then
+                                            DrawParodString(SubCalculus, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                        Else
+                                            DrawParodString(SubCalculus, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                        End If
+                                    Case EnumExamine.opExSupraCalculus
+                                        If intArrayColumn = 1 Then
+                                            DrawParodString(SupraCalculus, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                        Else
+                                            DrawParodString(SupraCalculus, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                        End If
+                                    Case EnumExamine.opExSuppuration
+                                        If intArrayColumn = 1 Then
+                                            DrawParodString(Suppuration, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX - textWidth, sngY1Twips)
+                                        Else
+                                            DrawParodString(Suppuration, New Font(strFontFamily, FontSize, FontStyle.Regular), ColorTranslator.FromOle(CInt(BarChartTextColour)), sngToothTextStartX, sngY1Twips)
+                                        End If
+                                End Select
+                            End If
+                        End With
+                    End If
+                Loop
+                ' A non-generic IEnumerator need not implement IDisposable, hence the TryCast
+                ' before Dispose.
+                Dim myCoordinatesIteratorToDispose As System.IDisposable = TryCast(myCoordinatesIterator, System.IDisposable)
+                If Not myCoordinatesIteratorToDispose Is Nothing Then
+                    myCoordinatesIteratorToDispose.Dispose()
+                End If
+                ' Nchsten Zahn - sngToothWidth
+                intArrayColumn = CShort(intArrayColumn + 1)
+                i = CShort(i + 1)
+            Loop
+            Dim myRWKToothIteratorToDispose As System.IDisposable = TryCast(myRWKToothIterator, System.IDisposable)
+            If Not myRWKToothIteratorToDispose Is Nothing Then
+                myRWKToothIteratorToDispose.Dispose()
+            End If
+
+        Loop
+        Dim myRWKToothsIteratorToDispose As System.IDisposable = TryCast(myRWKToothsIterator, System.IDisposable)
+        If Not myRWKToothsIteratorToDispose Is Nothing Then
+            myRWKToothsIteratorToDispose.Dispose()
+        End If
+
+        Exit Sub
+
+PrintToothText_Error:
+        RaiseEvent ActiveXControlError(Me, New OPUS.Original.ParodGraph.ActiveXControlErrorEventArgs("ParodGraphCtrl2", "PrintToothText", Err()))
+
+    End Sub
 End Class

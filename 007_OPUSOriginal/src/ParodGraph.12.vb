@@ -528,4 +528,20 @@ ERR_Renamed:
 ERR_Renamed:
         RaiseEvent ActiveXControlError(Me, New ActiveXControlErrorEventArgs("ParodGraphCtrl2", "PaintAllDeeps2", Err))
     End Sub
+
+    ''' <summary>
+    ''' Order matters here. The cells must be rebuilt before they are laid out, and the selection
+    ''' can be moved only once coordinates exist. A tooth number of 0 means nothing is selected.
+    ''' </summary>
+    Private Sub DesignGraphic()
+        Call SetupMovement(mopEnumRegisterMethod, mopEnumTypeOfRegistration)
+
+        CreateGraphicClass()
+
+        DesignGraphicToothByTooth()
+
+        If objCurrentTooth.intCToothNr <> 0 Then
+            Call MovePosition("", EnumMove.opSelected)
+        End If
+    End Sub
 End Class

@@ -841,4 +841,80 @@ Err_Renamed:
     End Sub
 
 
+
+    ''' <summary>
+    ''' Repaints the previous tooth's number first and then the current one's. When both are the
+    ''' same tooth, the current one is painted last.
+    ''' </summary>
+    Private Sub PrintToothNumber()
+        Dim uToothRect As clsGraphicTooth
+
+        ' Only these statuses get a number. During a resize the previous tooth is skipped.
+        If (objLastTooth.enumCStatus = ToothStatus.opNormal Or _
+            objLastTooth.enumCStatus = ToothStatus.opImplant Or _
+            objLastTooth.enumCStatus = ToothStatus.opImplantWithCrown Or _
+            objLastTooth.enumCStatus = ToothStatus.opMissingOrExtractedToday) And _
+            objLastTooth.intCToothNr > 0 And Not bResize Then
+
+            uToothRect = _
+                        objGraphicTeeth.Item(objLastTooth.intCRow) _
+                                            (GetToothIndex(objLastTooth.intCToothNr))
+            ' Teeth below 31 are upper teeth and use the top number line, and the rest use the
+            ' line under the lower jaw.
+            If objLastTooth.intCToothNr < 31 Then
+
+                PaintToothNumber(objLastTooth.intCToothNr, objLastTooth.strCToothName, _
+                        uToothRect.ToothBeginX, sngToothNrY(0))
+
+            Else
+
+                PaintToothNumber(objLastTooth.intCToothNr, objLastTooth.strCToothName, _
+                        uToothRect.ToothBeginX, sngToothNrY(1))
+
+            End If
+            uToothRect = Nothing
+
+        End If
+
+
+        If (objCurrentTooth.enumCStatus = ToothStatus.opNormal Or _
+                objCurrentTooth.enumCStatus = ToothStatus.opImplant Or _
+                objCurrentTooth.enumCStatus = ToothStatus.opImplantWithCrown Or _
+                objCurrentTooth.enumCStatus = ToothStatus.opMissingOrExtractedToday) And _
+                objCurrentTooth.intCToothNr > 0 Then
+
+            uToothRect = _
+                        objGraphicTeeth.Item(objCurrentTooth.intCRow) _
+                                            (GetToothIndex(objCurrentTooth.intCToothNr))
+            If objCurrentTooth.intCToothNr < 31 Then
+
+                PaintToothNumber(objCurrentTooth.intCToothNr, objCurrentTooth.strCToothName, _
+                        uToothRect.ToothBeginX, sngToothNrY(0))
+
+            Else
+
+                PaintToothNumber(objCurrentTooth.intCToothNr, objCurrentTooth.strCToothName, _
+                        uToothRect.ToothBeginX, sngToothNrY(1))
+
+            End If
+            uToothRect = Nothing
+        Else
+            ' A tooth with another status is still marked while the PLI/GI entry is on tooth 18.
+            If objCurrentTooth.intCToothNr = 18 Then
+                Select Case objCurrentTooth.intCExamineType
+                    Case EnumExamine.opExPLI, EnumExamine.opExGI
+                        uToothRect = _
+                                    objGraphicTeeth.Item(objCurrentTooth.intCRow) _
+                                                        (GetToothIndex(objCurrentTooth.intCToothNr))
+
+                        MarkTooth(objCurrentTooth.intCToothNr, objCurrentTooth.strCToothName, _
+                                  uToothRect.ToothBeginX, sngToothNrY(0))
+
+                        uToothRect = Nothing
+
+                End Select
+            End If
+        End If
+
+    End Sub
 End Class

@@ -14,6 +14,11 @@ Partial Public Class ParodGraph
         opImplant
         opImplantWithCrown
         opMissingOrExtractedToday
+        ' Another version's names (PrintToothText) of the statuses whose tooth number this chart paints (0, 4, 5, 6
+        ' in PrintToothNumber and PaintAllDeeps2).
+        opPresentAndOk = opNormal
+        opMissingOrExtractedPreviously = opImplant
+        opTooth = opImplantWithCrown
     End Enum
 
 #End Region

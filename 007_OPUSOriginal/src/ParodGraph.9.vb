@@ -810,4 +810,134 @@ ErrHandler:
         DrawToothUpperGraph(showPreviousPocketValues)
         DrawToothLowerGraph(showPreviousPocketValues)
     End Sub
+
+    ''' <summary>
+    ''' Rebuilds the bar chart image. It lays out the graphic, applies the status data, then
+    ''' paints every tooth's cells on a fresh bitmap. varArrayToothNames must hold one name per
+    ''' tooth, in the order the rows and teeth are enumerated. A short array ends in the error
+    ''' event.
+    ''' </summary>
+    Public Sub PaintGraphic2(ByRef varArrayToothNames() As String, ByRef strToothName As String, ByRef strData() As String)
+        Dim enumEx As EnumExamine
+        Dim shtTooth As Short
+        Dim shtRow As Short
+        Dim shtToothIndex As Short
+
+        Dim sngX1 As Single 'constant left margin
+        Dim sngX2 As Single 'cell 1
+        Dim sngX3 As Single 'cell 2
+        Dim sngX4 As Single 'cell 3
+        Dim sngY1 As Single 'constant top margin
+        Dim sngY2 As Single 'bottom margin
+
+        On Error GoTo ErrHandler
+
+        ' DesignGraphic and SetToothStatus run first because the loop below reads each tooth's
+        ' coordinates and Status.
+        DesignGraphic()
+        SetToothStatus(strData)
+
+        ' BarChartBackColour holds an OLE colour value, hence the conversion.
+        picParod.BackColor = ColorTranslator.FromOle(CInt(BarChartBackColour))
+
+        ' Every call creates a new bitmap the size of picParod, so painting starts blank at
+        ' the current control size. DrawToothUpperGraph and DrawToothLowerGraph draw on this
+        ' image.
+        Dim bmp As Image = New Bitmap(picParod.Width, picParod.Height)
+        picParod.Image = bmp
+
+
+        For Each objGraphicToothRow In objGraphicTeeth
+            shtRow = objGraphicToothRow.ToothRow
+            For Each objGraphicTooth In objGraphicToothRow
+                shtTooth = objGraphicTooth.ToothNumber
+                ' shtToothIndex starts at 0 and is not reset per row. The first tooth of row 2
+                ' therefore takes the name that follows the last tooth of row 1.
+                objGraphicTooth.ToothName = varArrayToothNames(shtToothIndex)
+
+                ' Statuses 0, 4, 5 and 6 have every cell painted. Any other status paints only
+                ' the PLI/GI grid.
+                If objGraphicTooth.Status = 0 Or objGraphicTooth.Status = 4 _
+                Or objGraphicTooth.Status = 5 Or objGraphicTooth.Status = 6 Then
+                    For Each objCoordinates In objGraphicTooth
+                        With objCoordinates
+                            enumEx = .ExamineType
+                            sngX1 = .x1
+                            sngX2 = .x2
+                            sngX3 = .x3
+                            sngX4 = .x4
+                            sngY1 = .y1
+                            sngY2 = .y2
+                        End With
+                        With picParod
+                            If ((enumEx <> EnumExamine.opExPlaque) Or (enumEx <> EnumExamine.opExBleeding)) And BPLIGI Or _
+                                (enumEx <> EnumExamine.opExInv) Or _
+                                (enumEx <> EnumExamine.opExAdvInv) Or _
+                                (enumEx <> EnumExamine.opExMob) Then
+                                'hvis status gi eller pli, plu eller gingivitt
+                                If enumEx = EnumExamine.opExPLI Or _
+                                enumEx = EnumExamine.opExGI Then
+                                    ' The PLI/GI grid is drawn only from tooth 18's
+                                    ' coordinates. It is painted once for each row that holds
+                                    ' tooth 18, not once per tooth.
+                                    If shtTooth = 18 Then
+                                        PaintPLIGI(sngX1, sngX2, sngX3, sngX4, sngY1, sngY2, enumEx)
+                                    End If
+                                ElseIf enumEx = EnumExamine.opExAdvInv And shtRow = 1 Then
+                                    PaintFullFurcationCells(shtTooth, sngX1, sngX2, sngX3, sngX4, sngY1, sngY2)
+                                ElseIf enumEx = EnumExamine.opExInv Then
+                                    PaintSimpleFurcationCells(enumEx, shtTooth, sngX1, sngX2, sngX3, _
+                                                 sngX4, sngY1, sngY2)
+                                Else
+                                    DrawCell(enumEx, shtTooth, sngX1, sngX2, sngX3, _
+                                             sngX4, sngY1, sngY2)
+                                End If
+                            End If
+                        End With
+                    Next objCoordinates
+                Else
+                    For Each objCoordinates In objGraphicTooth
+                        'Teeth that are not in ToothStatus 0 only paint PLI and GI and Pocket value 18
+                        With objCoordinates
+                            enumEx = .ExamineType
+                            sngX1 = .x1
+                            sngX2 = .x2
+                            sngX3 = .x3
+                            sngX4 = .x4
+                            sngY1 = .y1
+                            sngY2 = .y2
+                        End With
+                        If ((enumEx <> EnumExamine.opExPlaque) Or (enumEx <> EnumExamine.opExBleeding)) And BPLIGI Or _
+                                    (enumEx <> EnumExamine.opExInv) Or _
+                                    (enumEx <> EnumExamine.opExAdvInv) Or _
+                                    (enumEx <> EnumExamine.opExMob) Then
+                            If enumEx = EnumExamine.opExPLI Or _
+                            enumEx = EnumExamine.opExGI Then
+                                If shtTooth = 18 Then
+                                    PaintPLIGI(sngX1, sngX2, sngX3, sngX4, sngY1, sngY2, enumEx)
+                                End If
+                            End If
+                        End If
+                    Next objCoordinates
+                End If
+                shtToothIndex = shtToothIndex + 1
+            Next objGraphicTooth
+        Next objGraphicToothRow
+
+        ' Both jaw graphs receive the same full status array, not a part for each jaw.
+        _toothGraphUpperJaw.StatusData = strData
+        _toothGraphLowerJaw.StatusData = strData
+
+        UpdateCurrentTooth()
+
+        ' strToothName is only cleared when there is no current tooth. Otherwise the caller's
+        ' value is left as it was.
+        If objCurrentTooth.intCToothNr = 0 Then strToothName = ""
+
+        Exit Sub
+' Errors from any step, including a short name array, are reported through ActiveXControlError.
+' picParod may then show a partly painted image.
+ErrHandler:
+        RaiseEvent ActiveXControlError(Me, New ActiveXControlErrorEventArgs("ParodGraphCtrl2", "PaintGraphic2", Err))
+    End Sub
 End Class

@@ -376,6 +376,19 @@ ErrorHandler:
         opExSuppuration = 12
         opExSubCalculus = 13
         opExSupraCalculus = 14
+        ' Examinations of another version of the chart that its members read (ShowSelectedTooth, ValidateKeyPress,
+        ' LocateTooth); this chart lays out no cell of them: the next free values.
+        opExTooth = 15
+        opExGM = 16
+        opExGMCrown = 17
+        opExPMSR = 18
+        opExIM = 19
+        opExDesc1 = 20
+        opExDesc2 = 21
+        opExGingMargin = 22
+        opExMobility = 23
+        opExFurcation = 24
+        opExMobility2 = 25
     End Enum
 
     Public Enum EnumMove
@@ -403,6 +416,10 @@ ErrorHandler:
         opPocketToothByTooth = 3
         opFurcMobPocketToothByTooth = 4
         opPerioProbe = 5
+        ' Methods of another version that frmPeriodontal.MovePosition reads; the options window stores 1 to 5 only:
+        ' the next free values.
+        opPerioTotal = 6
+        opPerioSide = 7
     End Enum
 
     Public Enum EnumTypeOfPerioRegistration
@@ -415,6 +432,12 @@ ErrorHandler:
         opRegularDesign = 0
         opToothByToothInMiddle = 1
         opToothByTooth = 2
+        ' Another version's names of the designs (PaintToothNumber): the designs this chart sets under theirs, so
+        ' each design paints its tooth numbers; BoP, which no setting gives, the next free value.
+        old = opRegularDesign
+        standard = opToothByToothInMiddle
+        PdOnly = opToothByTooth
+        BoP = 3
     End Enum
 
     Public Enum EnumShowPocketAsType
@@ -486,4 +509,169 @@ ErrorHandler:
     Public Delegate Sub ToothHistoryBackColourChangeEventHandler()
     Public Delegate Sub ToothHistoryTextColourChangeEventHandler()
 
+
+    Public Function MovePosition(ByRef strToothName As String, ByVal m As EnumMove) As Short
+        Dim enumCurrentToothRegisterMethod As EnumMovement
+        Dim blnContinue As Boolean
+        On Error GoTo ErrorHandler
+        CheckIfCurrentStillExists()
+        '-- Do not set lastpos to selected pos. if not
+        '-- called via select position, but called from internal
+        '-- source via select position --- junks up the toothstatus
+        If intCallAgain = 0 Then objLastTooth = objCurrentTooth
+        ' The loop variables are the class fields objGraphicToothRow and objGraphicTooth, so after
+        ' the scan they hold the last row and tooth. The scan never stops early. blnContinue
+        ' becomes True if any tooth in any row has status 0, 4, 5 or 6.
+        For Each objGraphicToothRow In objGraphicTeeth
+            For Each objGraphicTooth In objGraphicToothRow
+                If objGraphicTooth.Status = 0 Or objGraphicTooth.Status = 4 Or objGraphicTooth.Status = 5 Or objGraphicTooth.Status = 6 Then
+                    blnContinue = True
+                End If
+            Next objGraphicTooth
+        Next
+        ' When no tooth has one of those statuses, nothing moves and the function returns 0,
+        ' because the return value is only set at the end.
+        If blnContinue = False Then Exit Function
+
+        Select Case m
+            ' For opSelected and opPrev, only the perio probe method moves. With any other method
+            ' the current tooth stays where it is, and only the status check below runs.
+            Case EnumMove.opSelected, EnumMove.opPrev
+                Select Case RegisterMethod
+                    Case EnumRegisterMethod.opPerioProbe
+                        ' m is copied into the EnumMovement variable and read back after DoMove.
+                        ' Any direction DoMove writes into it therefore carries into the rest of
+                        ' this call and into recursive skip calls.
+                        enumCurrentToothRegisterMethod = m
+                        DoMove(enumCurrentToothRegisterMethod, objCurrentTooth.intCCell, objCurrentTooth.intCExamineType, objCurrentTooth.intCPLIGIPos, objCurrentTooth.intCRow, objCurrentTooth.intCToothNr)
+                        m = enumCurrentToothRegisterMethod
+                End Select
+            Case Else
+                Select Case RegisterMethod
+                    Case EnumRegisterMethod.opToothByTooth
+                        Call MoveToothByTooth()
+                    Case EnumRegisterMethod.opPocketToothByTooth
+                        Call MovePocketToothByTooth()
+                    Case EnumRegisterMethod.opFurcMobPocketToothByTooth
+                        Call MoveFurcMobPocketToothByTooth()
+                    Case EnumRegisterMethod.opPerioProbe
+                        enumCurrentToothRegisterMethod = m
+                        DoMove(enumCurrentToothRegisterMethod, objCurrentTooth.intCCell, objCurrentTooth.intCExamineType, objCurrentTooth.intCPLIGIPos, objCurrentTooth.intCRow, objCurrentTooth.intCToothNr)
+                        m = enumCurrentToothRegisterMethod
+                    Case Else
+                        Call MoveStandard2()
+                End Select
+        End Select
+
+        ' opFirst is passed on as opNext to any recursive skip call below, so a nested call never
+        ' repeats an opFirst move.
+        If m = EnumMove.opFirst Then m = EnumMove.opNext
+
+        ' Tooth number 0 means no tooth is current. Its stored status is then kept instead of
+        ' being read from the chart.
+        If objCurrentTooth.intCToothNr <> 0 Then objCurrentTooth.enumCStatus = CType(objGraphicTeeth.Item(objCurrentTooth.intCRow).Item(GetToothIndex(objCurrentTooth.intCToothNr)).Status, ToothStatus)
+
+        If objCurrentTooth.enumCStatus = ToothStatus.opNormal Or objCurrentTooth.enumCStatus = ToothStatus.opImplant Or objCurrentTooth.enumCStatus = ToothStatus.opImplantWithCrown Then
+            UpdateCurrentTooth()
+            PrintToothNumber()
+            strToothName = GetSelectedToothName()
+            SetCurrentValues()
+        ElseIf objCurrentTooth.intCToothNr = 18 Then
+            Select Case objCurrentTooth.intCExamineType
+                Case EnumExamine.opExInv, EnumExamine.opExPLI, EnumExamine.opExGI
+                    UpdateCurrentTooth()
+                    strToothName = GetSelectedToothName()
+                    PrintToothNumber()
+                    SetCurrentValues()
+                Case Else
+                    ' A skipped tooth is passed over by calling MovePosition again with the same
+                    ' direction. intCallAgain stays above zero during the nested call, so
+                    ' objLastTooth keeps the tooth the outermost call started from. When
+                    ' bStopMoving is True the skip does not happen. The flag is cleared on the way
+                    ' out, so it stops one level only.
+                    If bStopMoving = False Then
+                        intCallAgain = intCallAgain + 1
+                        MovePosition(strToothName, m)
+                        intCallAgain = intCallAgain - 1
+                    End If
+                    bStopMoving = False
+            End Select
+        Else
+            ' This is the same skip as for tooth 18 above, and it has no depth limit. The
+            ' recursion ends only when a move lands on an accepted tooth, when bStopMoving is
+            ' True, or when an error is raised.
+            If bStopMoving = False Then
+                intCallAgain = intCallAgain + 1
+                MovePosition(strToothName, m)
+                intCallAgain = intCallAgain - 1
+            End If
+            bStopMoving = False
+        End If
+
+        ' The row is read after any nested calls, so it is the row of the tooth finally landed on.
+        ' The nested calls' own return values are discarded.
+        MovePosition = objCurrentTooth.intCRow
+
+        Exit Function
+
+' Each recursion level has its own handler. An error in a nested call is reported there, and the
+' caller still decrements intCallAgain. After reporting, the function returns 0.
+ErrorHandler:
+        Dim oErr As ErrObject : oErr = Err
+        RaiseEvent ActiveXControlError(Me, New ActiveXControlErrorEventArgs("ParodGraphCtrl2", "MovePosition", oErr))
+    End Function
+
+    ''' <summary>
+    ''' Returns LocateTooth's result for a point in the current examine cell of the given tooth.
+    ''' Only the row and tooth come from the parameters; the examine type, cell and row 4 test use
+    ''' the class fields. A row or tooth of 0 asks for point 0,0. If the tooth has no entry for the
+    ''' examine type, the result is Nothing.
+    ''' </summary>
+    Public Function LocateTooth2(ByVal intRow As Short, ByVal intToothNr As Short) As String
+        Dim intCurrentCelle As Short, intCellCount As Short, blnTennerFunnet As Boolean
+        Dim objGTooth As clsGraphicTooth
+        Dim objCoords As clsCoordinates
+        On Error GoTo ErrorHandler
+
+        If intRow <> 0 And intToothNr <> 0 Then
+            objGTooth = objGraphicTeeth.Item(intRow).Item(GetToothIndex(intToothNr))
+            intCurrentCelle = 1
+            intCellCount = objGTooth.Count
+            Do While intCurrentCelle <= intCellCount And blnTennerFunnet = False
+                objCoords = objGTooth.Item(intCurrentCelle)
+                If objCoords.ExamineType = intExamineType Then
+                    blnTennerFunnet = True
+                    ' And binds tighter than Or, so the row 4 test applies only to opExAdvInv.
+                    ' Mobility, involvement and both calculus types always locate at x1, and
+                    ' advanced involvement in row 4 does too.
+                    If intExamineType = EnumExamine.opExMob Or intExamineType = EnumExamine.opExInv Or intExamineType = EnumExamine.opExSubCalculus Or intExamineType = EnumExamine.opExSupraCalculus Or intExamineType = EnumExamine.opExAdvInv And intCurrentToothRow = 4 Then
+                        LocateTooth2 = LocateTooth(objCoords.x1, objCoords.y1, "")
+                    ElseIf intExamineType = EnumExamine.opExAdvInv Then
+                        If intCurrentToothCell = 1 Then
+                            LocateTooth2 = LocateTooth(objCoords.x1, objCoords.y1, "")
+                        Else
+                            LocateTooth2 = LocateTooth(objCoords.x3, objCoords.y1, "")
+                        End If
+                    Else
+                        ' Aims at the middle of the current cell. Example: a tooth width of 240
+                        ' split into 6 cells, cell 2, gives 240 / 6 * 1.5 = 60, so the point is x1
+                        ' + 60.
+                        LocateTooth2 = LocateTooth(objCoords.x1 + sngToothWidth / GetNumberOfCells(CType(intExamineType, EnumExamineType)) * (intCurrentToothCell - 0.5), objCoords.y1, "")
+                    End If
+                End If
+                objCoords = Nothing
+                intCurrentCelle = intCurrentCelle + 1
+            Loop
+            objGTooth = Nothing
+        Else
+            LocateTooth2 = LocateTooth(0, 0, "")
+        End If
+
+        Exit Function
+ErrorHandler:
+        Dim oErr As ErrObject : oErr = Err
+        RaiseEvent ActiveXControlError(Me, New ActiveXControlErrorEventArgs("ParodGraphCtrl2", "LocateTooth2", oErr))
+        Exit Function
+
+    End Function
 End Class

@@ -24,6 +24,9 @@
 		opExSuppuration = 11
 		opExSubCalculus = 12
 		opExSupraCalculus = 13
+		' frmPeriodontal.GetCurrentValue reads the supra calculus under this name: the value ParodGraph.EnumExamine
+		' gives it (the two enums are converted by number).
+		opExSupraCalculus2 = 14
 	End Enum
 	
 	Public Enum ToothStatusType

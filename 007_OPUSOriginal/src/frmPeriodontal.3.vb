@@ -433,4 +433,38 @@ ErrorHandler:
             End If
         End With
     End Function
+
+    Private Sub cmdGetText_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGetText.Click
+        Dim opCategory As clsUOPreDefText.EnumPreDefCategory
+        On Error GoTo ErrorHandler
+        With objPreDef
+            ' Only tabs 2 to 8 map to a category. Any other tab passes opCategory at its default
+            ' value.
+            Select Case TabStrip2.SelectedIndex
+                Case 2
+                    opCategory = clsUOPreDefText.EnumPreDefCategory.opParodXray
+                Case 3
+                    opCategory = clsUOPreDefText.EnumPreDefCategory.opParodDiagnose
+                Case 4
+                    opCategory = clsUOPreDefText.EnumPreDefCategory.opParodTreatPlan
+                Case 5
+                    opCategory = clsUOPreDefText.EnumPreDefCategory.opParodSurgery
+                Case 6
+                    opCategory = clsUOPreDefText.EnumPreDefCategory.opParodMedTreat
+                Case 7
+                    opCategory = clsUOPreDefText.EnumPreDefCategory.opParodPrognose
+                Case 8
+                    opCategory = clsUOPreDefText.EnumPreDefCategory.opParodComments
+            End Select
+            ' On-top status is turned off while the text picker is open and turned back on once
+            ' Display3 returns.
+            SetFormOnTopStatus(False)
+            .IniConnection2(objUOPeriodontal.Con)
+            .Display3(clsUOPreDefText.EnumParentArea.opParod, opCategory, objUOPeriodontal.EmployeeID)
+            SetFormOnTopStatus(True)
+        End With
+        Exit Sub
+ErrorHandler:
+        ShowMessage(Err, "cmdGetText_Click")
+    End Sub
 End Class

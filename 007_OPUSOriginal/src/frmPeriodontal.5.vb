@@ -352,4 +352,250 @@ ErrorGetSurfaceName:
 		End If
 	End Sub
 
+
+	''' <summary>
+	''' Fills strData for one kind of measurement of the exam on the selected TabStrip1 tab. Each
+	''' kind has its own index layout: PLI and GI use 1 to 8, status uses 1 to 32, mobility uses 0
+	''' to 31, investment uses 0 to 11, advanced investment uses 0 to 25, and pocket, plaque,
+	''' retraction and bleeding use 0 to 127. Callers must size the array for the kind they ask for.
+	''' </summary>
+	Private Sub GetVisualTeethData(ByRef strData() As String, ByVal opEnumExamine As EnumExamine)
+		
+		On Error GoTo ErrorGetVisualTeethData
+		
+		Dim tPerioTab As BPerio
+		Dim TabIndex As Long
+		Dim lngCnt As Long
+		Dim i, j, k, l As Long
+		Dim lngUbound As Long
+		Dim vTempIndex As Long
+		Dim vToothArr() As Object
+		Dim obTooth As BTooth
+		
+        ' The tab's Tag holds the exam key into PerioCol. If no tab is selected or the Tag is not
+        ' numeric, this throws and the error handler shows a message.
+        TabIndex = CLng(CStr(TabStrip1.SelectedTab.Tag))
+
+        Select Case opEnumExamine
+            Case EnumExamine.opExPLI
+                tPerioTab = PerioCol(TabIndex)
+                For lngCnt = 1 To 8
+                    strData(lngCnt) = PerioCol.ConvValFromDB(tPerioTab.PLI(lngCnt))
+                Next
+                tPerioTab = Nothing
+                Exit Sub
+            Case EnumExamine.opExGI
+                tPerioTab = PerioCol(TabIndex)
+                For lngCnt = 1 To 8
+                    strData(lngCnt) = PerioCol.ConvValFromDB(tPerioTab.GI(lngCnt))
+                Next
+                tPerioTab = Nothing
+                Exit Sub
+            Case EnumExamine.opExBleeding, EnumExamine.opExPocket, EnumExamine.opExPlaque, EnumExamine.opExRet
+                tPerioTab = PerioCol(TabIndex)
+                lngCnt = 0
+
+                ' There are four chart rows and each row covers all 16 teeth of one jaw. Rows 1
+                ' and 2 are the upper jaw and rows 3 and 4 the lower jaw.
+                For I = 1 To 4
+                    If I = 1 Then
+                        vToothArr = New Object() {18, 17, 16, 15, 14, 13, 12, 11, 21, 22, 23, 24, 25, 26, 27, 28}
+                    ElseIf I = 3 Then
+                        vToothArr = New Object() {48, 47, 46, 45, 44, 43, 42, 41, 31, 32, 33, 34, 35, 36, 37, 38}
+                    End If
+                    ' Setting J to 1 makes the inner loop run for L = 0 and 1, which gives two
+                    ' surfaces per tooth per row. That makes 4 rows x 16 teeth x 2 = 128 entries,
+                    ' at indexes 0 to 127.
+                    J = 1
+                    lngUbound = VB.UBound(vToothArr)
+                    For K = 0 To lngUbound
+                        obTooth = tPerioTab.Item(vToothArr(K))
+                        For L = 0 To j
+                            ' GetSurface receives a 1-based surface number, the row and the tooth,
+                            ' and always uses 4-point registration here. The index it returns
+                            ' selects which stored value of the tooth is read.
+                            vTempIndex = GetSurface(opEnumExamine, (L + 1), i, vToothArr(k), ParodGraph.EnumTypeOfPerioRegistration.op4Point)
+                            Select Case opEnumExamine
+                                Case EnumExamine.opExPocket
+                                    strData(lngCnt) = PerioCol.ConvValFromDB(obTooth.Pocket(CInt(Val(CStr(vTempIndex)))))
+
+                                    'Check if to compare and get from Original DB.
+                                    If PerioCol.Count > 1 And TabStrip1.SelectedIndex < TabStrip1.TabPages.Count Then
+                                        ' This compares with the exam on the next tab.
+                                        ' strCompareData gets the same index for the same tooth
+                                        ' surface as strData.
+                                        strCompareData(lngCnt) = PerioCol.ConvValFromDB(PerioCol.Item(TabStrip1.TabPages.Item(TabStrip1.SelectedIndex + 1).Tag).Item(vToothArr(k)).Pocket(CInt(Val(CStr(vTempIndex)))))
+                                    Else
+                                        ' When there is only one exam, the compare data equals the
+                                        ' exam's own data, so no pocket differs.
+                                        strCompareData(lngCnt) = strData(lngCnt)
+                                    End If
+                                Case EnumExamine.opExPlaque
+                                    strData(lngCnt) = PerioCol.ConvValFromDB(obTooth.Plaque(CInt(Val(CStr(vTempIndex)))))
+                                Case EnumExamine.opExRet
+                                    strData(lngCnt) = PerioCol.ConvValFromDB(obTooth.Ret(CInt(Val(CStr(vTempIndex)))))
+                                Case EnumExamine.opExBleeding
+                                    strData(lngCnt) = PerioCol.ConvValFromDB(obTooth.Bleeding(CInt(Val(CStr(vTempIndex)))))
+                            End Select
+
+                            ' The counter runs on across teeth and rows, so an entry's position
+                            ' depends on the row, tooth and surface order above.
+                            lngCnt = lngCnt + 1
+                        Next l
+                        obTooth = Nothing
+                    Next k
+
+                Next i
+                tPerioTab = Nothing
+                Exit Sub
+            Case Else
+                Select Case opEnumExamine
+                    Case EnumExamine.opExInv
+                        lngCnt = 0
+                        ' Investment is read only for these 12 molars, stored at indexes 0 to 11.
+                        vToothArr = New Object() {18, 17, 16, 26, 27, 28, 48, 47, 46, 36, 37, 38}
+                    Case EnumExamine.opExAdvInv
+                        lngCnt = 0
+                        ' For advanced investment, the 10 upper teeth get two values each and the
+                        ' 6 lower teeth get one each. That gives 20 + 6 = 26 entries, at indexes 0
+                        ' to 25.
+                        vToothArr = New Object() {18, 17, 16, 15, 14, 24, 25, 26, 27, 28, 48, 47, 46, 36, 37, 38}
+                    Case EnumExamine.opExStatus
+                        ' Status starts at index 1, so the 32 teeth fill indexes 1 to 32, which
+                        ' matches the 1 to 32 loop in ShowVisualTeeth.
+                        lngCnt = 1
+                        vToothArr = New Object() {18, 17, 16, 15, 14, 13, 12, 11, 21, 22, 23, 24, 25, 26, 27, 28, 48, 47, 46, 45, 44, 43, 42, 41, 31, 32, 33, 34, 35, 36, 37, 38}
+                    Case EnumExamine.opExMob
+                        lngCnt = 0
+                        vToothArr = New Object() {18, 17, 16, 15, 14, 13, 12, 11, 21, 22, 23, 24, 25, 26, 27, 28, 48, 47, 46, 45, 44, 43, 42, 41, 31, 32, 33, 34, 35, 36, 37, 38}
+                End Select
+
+                tPerioTab = PerioCol(TabIndex)
+                lngUbound = VB.UBound(vToothArr)
+                For I = 0 To lngUbound
+
+                    Select Case opEnumExamine
+                        Case EnumExamine.opExStatus
+                            strData(lngCnt) = CStr(tPerioTab(vToothArr(i)).Status)
+
+                        Case EnumExamine.opExMob
+                            strData(lngCnt) = PerioCol.ConvValFromDB(tPerioTab(vToothArr(i)).Mob)
+
+                        Case EnumExamine.opExInv
+                            strData(lngCnt) = PerioCol.ConvValFromDB(tPerioTab.Inv(vToothArr(i)))
+
+                        Case EnumExamine.opExAdvInv
+                            ' Tooth numbers above 28 are lower-jaw teeth, and they get only the
+                            ' first advanced investment value.
+                            If vToothArr(i) > 28 Then
+                                ' Reassigning lngUbound here does not change the outer loop,
+                                ' because a VB For loop evaluates its upper bound once, at the
+                                ' start.
+                                lngUbound = 1
+                            Else
+                                lngUbound = 2
+                            End If
+                            J = 1
+                            For K = 1 To lngUbound
+                                'Temporary fix for the new strategy to use EnumTyperOfRegistration.op4Point
+                                If J = 1 Then
+                                    strData(lngCnt) = PerioCol.ConvValFromDB(tPerioTab.AdvInv1(vToothArr(i)))
+                                Else
+                                    strData(lngCnt) = PerioCol.ConvValFromDB(tPerioTab.AdvInv2(vToothArr(i)))
+                                End If
+                                J = 2
+                                lngCnt = lngCnt + 1
+                            Next
+                            ' This undoes the extra increment at the end of the outer loop. As a
+                            ' result each tooth advances the counter by exactly the number of
+                            ' values it wrote.
+                            lngCnt = lngCnt - 1
+                    End Select
+
+                    lngCnt = lngCnt + 1
+                Next
+                tPerioTab = Nothing
+                Exit Sub
+        End Select
+		
+ErrorGetVisualTeethData: 
+		ShowMessage(Err, "GetVisualTeethData")
+	End Sub
+
+    Private Function ShowVisualTeeth() As Boolean
+
+        ' Show datasets in teeth
+
+        On Error GoTo err_ShowVisualTeeth
+        Dim vTypeOrderDescends As Boolean
+        Dim vColNo As Short
+        Dim s() As String
+        ' The status arrays have 33 slots, of which index 0 is unused, because status is stored at
+        ' indexes 1 to 32.
+        Dim vIntegerStatusArr(32) As Short
+        Dim vIntegerDataArr(256) As Short
+        Dim vToothnameArr() As String
+        Dim vStringDataArr(256) As String
+        Dim vStringStatusArr(32) As String
+
+        tsToothName.Text = strNoToothChoosen
+
+        ' Clean Teeth
+        With VisualTeeth1
+
+            .ClearPicture()
+
+            ' Get Status
+            GetVisualTeethData(vStringStatusArr, EnumExamine.opExStatus)
+
+            ' Make array of Integers
+            For vColNo = 1 To 32
+                ' A status value that is not numeric makes CShort throw, which jumps to the error
+                ' handler.
+                vIntegerStatusArr(vColNo) = CShort(vStringStatusArr(vColNo))
+            Next
+
+            ' Make toothnames array
+            MakeToothNameArray(vToothnameArr)
+
+            ' Fill string array with Values for print
+            .FillWithValues(vIntegerStatusArr, vToothnameArr)
+
+            ' Make toothnames and status
+            .PaintTeeth2(vStringDataArr, EnumExamine.opExStatus)
+            ' At this point vStringDataArr has not been filled. Status and tooth names were passed
+            ' in through FillWithValues.
+            .PaintTeeth2(vStringDataArr, EnumExamine.opExToothName) ' Land Tandnummer skrives her
+
+            ' Fill DataArr (Pocket)
+            GetVisualTeethData(strData, EnumExamine.opExPocket)
+            ' GetVisualTeethData also fills strCompareData when it reads pocket depths. It must
+            ' run before any comparison of pocket depths.
+            .PaintTeeth2(strData, EnumExamine.opExPocket) ' Lomme tegnes her
+
+            ' Choose is 1-based, and it returns an Object, so the result is cast back to
+            ' EnumExamine. The same array is reused for every kind without clearing it, so entries
+            ' beyond what a kind writes keep the previous kind's values.
+            For vColNo = 1 To 7
+                GetVisualTeethData(vStringDataArr, CType(Choose(vColNo, EnumExamine.opExPocket, EnumExamine.opExPlaque, EnumExamine.opExBleeding, EnumExamine.opExMob, EnumExamine.opExInv, EnumExamine.opExPLI, EnumExamine.opExGI), EnumExamine))
+                .PaintTeeth2(vStringDataArr, CType(Choose(vColNo, EnumExamine.opExPocket, EnumExamine.opExPlaque, EnumExamine.opExBleeding, EnumExamine.opExMob, EnumExamine.opExInv, EnumExamine.opExPLI, EnumExamine.opExGI), EnumExamine))
+            Next
+            vStringDataArr = Nothing
+            vStringStatusArr = Nothing
+
+            ' SetText resets this flag to False itself, so the assignment after the call only
+            ' repeats that.
+            bGettingData = True
+            SetText()
+            bGettingData = False
+        End With
+        Exit Function
+
+err_ShowVisualTeeth:
+
+        vStringDataArr = Nothing
+        vStringStatusArr = Nothing
+        ShowMessage(Err, "ShowVisualTeeth")
+
+    End Function
 End Class

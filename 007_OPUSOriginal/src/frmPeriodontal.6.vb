@@ -300,4 +300,158 @@ pErr:
         Dim s As String = "ShowNumbersChart"
         ShowMessage(Err, s)
     End Sub
+
+    ''' <summary>
+    ''' Puts the selected tooth's name and its value for the current examination type in the toolbar
+    ''' label. An empty name shows strNoToothChoosen instead.
+    ''' </summary>
+    Private Sub ShowSelectedTooth(ByVal strToothName As String)
+
+        On Error GoTo pErr
+
+        Dim Surface As Short
+        Dim strValue As String
+        Dim strAIV1 As String
+        Dim strAIV2 As String
+        Dim UDChart As String
+        Dim objPerio As BPerio
+
+
+        If Len(strToothName) > 0 Then
+            ' With tooth number 0, strValue is never set and the label shows the name followed by
+            ' "[]".
+            If ParodGraph1.intCurrentToothNumber <> 0 Then
+                UDChart = CStr(Me.TabStrip1.SelectedTab.Tag) 'Gets current ParodId
+
+                objPerio = PerioCol.Item(UDChart)
+
+                Select Case ParodGraph1.intExamineType
+
+                    Case ParodGraph.EnumExamine.opExPLI
+                        strValue = objPerio.PLI(ParodGraph1.intCurrentPLIGIPos)
+                    Case ParodGraph.EnumExamine.opExGI
+                        strValue = objPerio.GI(ParodGraph1.intCurrentPLIGIPos)
+                    Case ParodGraph.EnumExamine.opExInv
+                        Select Case objPerio.Inv(ParodGraph1.intCurrentToothNumber)
+                            Case "3"
+                                strValue = "III"
+                            Case "2"
+                                strValue = "II"
+                            Case "1"
+                                strValue = "I"
+                            Case Else
+                                strValue = ""
+                        End Select
+                    Case ParodGraph.EnumExamine.opExAdvInv
+                        ' And binds tighter than Or. AdvInv1 is read for cell 1 on any row, and
+                        ' for cell 2 only on row 4. Every other position reads AdvInv2.
+                        If ParodGraph1.intCurrentToothCell = 1 Or ParodGraph1.intCurrentToothCell = 2 And ParodGraph1.intCurrentToothRow = 4 Then
+                            strAIV1 = objPerio.AdvInv1(ParodGraph1.intCurrentToothNumber)
+                            Select Case strAIV1
+                                Case "3"
+                                    strValue = "III"
+                                Case "2"
+                                    strValue = "II"
+                                Case "1"
+                                    strValue = "I"
+                                Case Else
+                                    strValue = ""
+                            End Select
+                        Else
+                            strAIV2 = objPerio.AdvInv2(ParodGraph1.intCurrentToothNumber)
+                            Select Case strAIV2
+                                Case "3"
+                                    strValue = "III"
+                                Case "2"
+                                    strValue = "II"
+                                Case "1"
+                                    strValue = "I"
+                                Case Else
+                                    strValue = ""
+                            End Select
+                        End If
+                    Case ParodGraph.EnumExamine.opExMob
+                        strValue = objPerio.Item(CStr(ParodGraph1.intCurrentToothNumber)).Mob
+                    Case ParodGraph.EnumExamine.opExSubCalculus
+                        If objPerio.Item(CStr(ParodGraph1.intCurrentToothNumber)).SubCalculus Then
+                            strValue = UpgradeSupport.LoadResString("parod_265") '"Ja"
+                        Else
+                            strValue = UpgradeSupport.LoadResString("parod_266") '"Nej"
+                        End If
+                    Case ParodGraph.EnumExamine.opExSupraCalculus
+                        If objPerio.Item(CStr(ParodGraph1.intCurrentToothNumber)).SupraCalculus Then
+                            strValue = UpgradeSupport.LoadResString("parod_265") '"Ja"
+                        Else
+                            strValue = UpgradeSupport.LoadResString("parod_266") '"Nej"
+                        End If
+                    Case Else
+                        Surface = GetSurface(CType(ParodGraph1.intExamineType, frmPeriodontal.EnumExamine), ParodGraph1.intCurrentToothCell, ParodGraph1.intCurrentToothRow, ParodGraph1.intCurrentToothNumber, ParodGraph1.TypeOfRegistration)
+
+                        With objPerio.Item(CStr(ParodGraph1.intCurrentToothNumber))
+                            Select Case ParodGraph1.intExamineType
+                                Case ParodGraph.EnumExamine.opExPocket
+                                    strValue = .Pocket(VB.Val(CStr(Surface)))
+                                Case ParodGraph.EnumExamine.opExPlaque
+                                    strValue = .Plaque(VB.Val(CStr(Surface)))
+                                Case ParodGraph.EnumExamine.opExRet
+                                    strValue = .Ret(VB.Val(CStr(Surface)))
+                                Case ParodGraph.EnumExamine.opExSuppuration
+                                    If .Suppuration(VB.Val(CStr(Surface))) = "1" Then
+                                        strValue = UpgradeSupport.LoadResString("parod_265") '"Ja"
+                                    Else
+                                        strValue = UpgradeSupport.LoadResString("parod_266") '"Nej"
+                                    End If
+                                Case ParodGraph.EnumExamine.opExBleeding
+                                    strValue = .Bleeding(VB.Val(CStr(Surface)))
+                            End Select
+                        End With
+                End Select
+                objPerio = Nothing
+
+                ' These types are shown as read. All other types, including suppuration, pass
+                ' through ConvValFromDB.
+                Select Case ParodGraph1.intExamineType
+                    Case ParodGraph.EnumExamine.opExTooth, ParodGraph.EnumExamine.opExInv, ParodGraph.EnumExamine.opExAdvInv, ParodGraph.EnumExamine.opExMob, ParodGraph.EnumExamine.opExSubCalculus, ParodGraph.EnumExamine.opExSupraCalculus, ParodGraph.EnumExamine.opExPLI, ParodGraph.EnumExamine.opExGI
+                    Case Else
+                        strValue = PerioCol.ConvValFromDB(strValue)
+                End Select
+            End If
+            tsToothName.Text = strToothName & " [" & strValue & "]"
+        Else
+            tsToothName.Text = strNoToothChoosen
+        End If
+
+        Exit Sub
+
+pErr:
+        Dim s As String = "ShowSelectedTooth"
+        ShowMessage(Err, s)
+    End Sub
+
+    ''' <summary>
+    ''' On Error Resume Next means any error raised while redrawing is ignored.
+    ''' </summary>
+    Private Sub VScroll1_Change(ByVal newScrollValue As Integer)
+        'Up    = 0
+        'Down  = 1
+        On Error Resume Next
+
+        ' 0 selects the upper jaw and any other value the lower. Nothing is redrawn if that jaw is
+        ' already shown.
+        If newScrollValue = 0 Then
+
+            If ParodGraph1.UpperJaw Then Exit Sub
+
+            ParodGraph1.UpperJaw = True
+        Else
+
+            If ParodGraph1.UpperJaw = False Then Exit Sub
+
+            ParodGraph1.UpperJaw = False
+        End If
+
+        ShowData(False, True, True, False)
+
+        ParodSetFocus()
+    End Sub
 End Class

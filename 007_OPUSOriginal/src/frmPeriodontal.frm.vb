@@ -233,4 +233,267 @@ Partial Friend Class frmPeriodontal
         End If
         PerioCol.Setting.SaveSettingGroup(PerioCol.MyParodSettings)
     End Sub
+
+    Private Sub mnuViewParodNotes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewParodNotes.Click, tsNotes.Click
+        ' Showing notes keeps the user's one-jaw choice.
+        If mnuViewParodNotes.Checked = False Then
+            bParodNotes = True
+            mnuViewParodNotes.Checked = True
+            tsNotes.Checked = True
+            PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowOneJaw).Value = mnuViewShowOneJaw.Checked
+            ParodGraph1.HalfSize = mnuViewShowOneJaw.Checked
+            ShowData(False, True, True, False)
+        Else
+            bParodNotes = False
+            mnuViewParodNotes.Checked = False
+            tsNotes.Checked = False
+            ' Hiding notes with AutomaticHalf on forces one-jaw (half size) even when the one-jaw
+            ' menu is unchecked. The menu check is left as it is.
+            If PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartAutomaticHalf).Value Then
+                PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowOneJaw).Value = True
+                ParodGraph1.HalfSize = True
+            Else
+                PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowOneJaw).Value = False
+                ParodGraph1.HalfSize = False
+            End If
+            ShowData(False, True, True, False)
+        End If
+        PerioCol.Setting.SaveSettingGroup(PerioCol.MyParodSettings)
+    End Sub
+
+    Private Sub tsExtIntoral_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExtIntoral.Click
+        ' This shares bParodNotes with the notes menu, but each keeps its own check state. Turning
+        ' either one off clears bParodNotes.
+        If tsExtIntoral.Checked = False Then
+            bParodNotes = True
+            tsExtIntoral.Checked = True
+            PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowOneJaw).Value = mnuViewShowOneJaw.Checked
+            ParodGraph1.HalfSize = mnuViewShowOneJaw.Checked
+            ShowData(False, True, True, False)
+            ' Opens the ExtOral tab when it has text, otherwise the IntOral tab when that has
+            ' text, otherwise leaves the current notes tab.
+            If PerioCol.Item(CStr(TabStrip1.SelectedTab.Tag)).ExtOral <> "" Then
+                TabStrip2.SelectTab(0)
+            ElseIf PerioCol.Item(CStr(TabStrip1.SelectedTab.Tag)).IntOral <> "" Then
+                TabStrip2.SelectTab(1)
+            End If
+        Else
+            bParodNotes = False
+            tsExtIntoral.Checked = False
+            If PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartAutomaticHalf).Value Then
+                PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowOneJaw).Value = True
+                ParodGraph1.HalfSize = True
+            Else
+                PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowOneJaw).Value = False
+                ParodGraph1.HalfSize = False
+            End If
+            ShowData(False, True, True, False)
+        End If
+        PerioCol.Setting.SaveSettingGroup(PerioCol.MyParodSettings)
+    End Sub
+
+    Private Sub mnuViewShowOneJaw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewShowOneJaw.Click, tsShowonejaw.Click
+        If mnuViewShowOneJaw.Checked = False Then
+            mnuViewShowOneJaw.Checked = True
+            tsShowonejaw.Checked = True
+        Else
+            mnuViewShowOneJaw.Checked = False
+            tsShowonejaw.Checked = False
+        End If
+
+        ' The menu check is the source for both the stored setting and the graph's half size.
+        PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowOneJaw).Value = mnuViewShowOneJaw.Checked
+        ParodGraph1.HalfSize = mnuViewShowOneJaw.Checked
+
+        ShowData(False, True, True, False)
+
+        PerioCol.Setting.SaveSettingGroup(PerioCol.MyParodSettings)
+    End Sub
+
+    Private Sub tsShowDifference_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsShowDifference.Click
+        If tsShowDifference.Checked = False Then
+            tsShowDifference.Checked = True
+        Else
+            tsShowDifference.Checked = False
+        End If
+        ' ShowDifference and ShowRed exclude each other in the settings: setting one clears the
+        ' other. The other toolbar button's check is not changed.
+        PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowRed).Value = False
+        PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowDiffence).Value = tsShowDifference.Checked
+        ShowData(True, True, True, False)
+
+        PerioCol.Setting.SaveSettingGroup(PerioCol.MyParodSettings)
+    End Sub
+
+    Private Sub tsShowRed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsShowRed.Click
+        If tsShowRed.Checked = False Then
+            tsShowRed.Checked = True
+        Else
+            tsShowRed.Checked = False
+        End If
+        PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowDiffence).Value = False
+        PerioCol.MyParodSettings.Item(ParodSettings.opParodBarChartShowRed).Value = tsShowRed.Checked
+        ShowData(True, True, True, False)
+
+        PerioCol.Setting.SaveSettingGroup(PerioCol.MyParodSettings)
+    End Sub
+
+    Private Sub ts0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts0.Click
+        ' And binds tighter than Or. Input is accepted when the graph is marking status, depth or
+        ' bleeding on a selected tooth (number not 0), or when a PLI or GI examination is on tooth
+        ' number 18.
+        If (ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opMarkDentalStatus Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opToothDeep Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opBleeding) And ParodGraph1.intCurrentToothNumber <> 0 Or ((ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18) Then
+            ts0.Checked = True
+            Dim sStart As Object
+            ' Busy-waits half a second on the UI thread so the button is seen pressed before the
+            ' value is entered. The form does not respond during the wait.
+            sStart = Microsoft.VisualBasic.DateAndTime.Timer
+            Do While Microsoft.VisualBasic.DateAndTime.Timer <= sStart + 0.5
+            Loop
+            ts0.Checked = False
+            ' 96 is the Windows virtual-key code for numeric keypad 0. The buttons for 1 to 6 send
+            ' 97 to 102, the same as the keypad.
+            ValidateKeyPress(96, -1)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Same as ts0 with key code 97 (keypad 1). Keep the entry condition the same in all seven
+    ''' buttons.
+    ''' </summary>
+    Private Sub ts1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts1.Click
+        If (ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opMarkDentalStatus Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opToothDeep Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opBleeding) And ParodGraph1.intCurrentToothNumber <> 0 Or ((ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18) Then
+            ts1.Checked = True
+            Dim sStart As Object
+            sStart = Microsoft.VisualBasic.DateAndTime.Timer
+            Do While Microsoft.VisualBasic.DateAndTime.Timer <= sStart + 0.5
+            Loop
+            ts1.Checked = False
+            ValidateKeyPress(97, -1)
+        End If
+    End Sub
+
+    Private Sub ts2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts2.Click
+        If (ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opMarkDentalStatus Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opToothDeep Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opBleeding) And ParodGraph1.intCurrentToothNumber <> 0 Or ((ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18) Then
+            ts2.Checked = True
+            Dim sStart As Object
+            sStart = Microsoft.VisualBasic.DateAndTime.Timer
+            Do While Microsoft.VisualBasic.DateAndTime.Timer <= sStart + 0.5
+            Loop
+            ts2.Checked = False
+            ValidateKeyPress(98, -1)
+        End If
+    End Sub
+
+    Private Sub ts3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts3.Click
+        If (ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opMarkDentalStatus Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opToothDeep Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opBleeding) And ParodGraph1.intCurrentToothNumber <> 0 Or ((ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18) Then
+            ts3.Checked = True
+            Dim sStart As Object
+            sStart = Microsoft.VisualBasic.DateAndTime.Timer
+            Do While Microsoft.VisualBasic.DateAndTime.Timer <= sStart + 0.5
+            Loop
+            ts3.Checked = False
+            ValidateKeyPress(99, -1)
+        End If
+    End Sub
+
+    Private Sub ts4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts4.Click
+        If (ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opMarkDentalStatus Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opToothDeep Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opBleeding) And ParodGraph1.intCurrentToothNumber <> 0 Or ((ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18) Then
+            ts4.Checked = True
+            Dim sStart As Object
+            sStart = Microsoft.VisualBasic.DateAndTime.Timer
+            Do While Microsoft.VisualBasic.DateAndTime.Timer <= sStart + 0.5
+            Loop
+            ts4.Checked = False
+            ValidateKeyPress(100, -1)
+        End If
+    End Sub
+
+    Private Sub ts5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts5.Click
+        If (ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opMarkDentalStatus Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opToothDeep Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opBleeding) And ParodGraph1.intCurrentToothNumber <> 0 Or ((ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18) Then
+            ts5.Checked = True
+            Dim sStart As Object
+            sStart = Microsoft.VisualBasic.DateAndTime.Timer
+            Do While Microsoft.VisualBasic.DateAndTime.Timer <= sStart + 0.5
+            Loop
+            ts5.Checked = False
+            ValidateKeyPress(101, -1)
+        End If
+    End Sub
+
+    Private Sub ts6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts6.Click
+        If (ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opMarkDentalStatus Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opToothDeep Or ParodGraph1.intCurrentStatus = ParodGraph.EnumStatus.opBleeding) And ParodGraph1.intCurrentToothNumber <> 0 Or ((ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18) Then
+            ts6.Checked = True
+            Dim sStart As Object
+            sStart = Microsoft.VisualBasic.DateAndTime.Timer
+            Do While Microsoft.VisualBasic.DateAndTime.Timer <= sStart + 0.5
+            Loop
+            ts6.Checked = False
+            ValidateKeyPress(102, -1)
+        End If
+    End Sub
+
+    Private Sub ParodGraph1_MouseDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As ParodGraph.MouseDownEventArgs) Handles ParodGraph1.MouseDown
+        On Error GoTo ErrParodGraph1_MouseDown
+        ' Clicking to select a tooth works only in the bar chart and only while the registration
+        ' is not locked.
+        If IsRegistrationLocked() = True Or objUOPeriodontal.ParodView <> clsUOPeriodontal.EnumView.opBarChart Then Exit Sub
+        Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+
+
+        ' The current tooth name is passed in, and the located tooth replaces it.
+        strToothName = ParodGraph1.LocateTooth(eventArgs.x, eventArgs.y, strToothName)
+
+        ShowSelectedTooth(strToothName)
+        ParodGraph1.Focus()
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+        Exit Sub
+ErrParodGraph1_MouseDown:
+        ShowMessage(Err, "ParodGraph1_MouseDown")
+    End Sub
+
+    ''' <summary>
+    ''' Copies the registration in the tab to the right of the selected one into the selected
+    ''' registration.
+    ''' </summary>
+    Private Sub CopyLatestRegistration()
+        On Error GoTo ErrCopyLatestRegistration
+        Dim intAnswer As Double
+        Dim strCurrent As String
+        Dim strFromID As String
+        Dim bOKToCopy As Boolean
+        ' There is nothing to copy when the selected tab is the last one.
+        If TabStrip1.SelectedIndex + 1 >= TabStrip1.TabPages.Count Then Exit Sub
+        strCurrent = TabStrip1.TabPages.Item(TabStrip1.SelectedIndex).Tag
+        strFromID = TabStrip1.TabPages.Item(TabStrip1.SelectedIndex + 1).Tag
+        ' Style 52 is Yes/No buttons (4) plus the exclamation icon (48).
+        intAnswer = Val(MsgBox(UpgradeSupport.LoadResString("parod_319"), 52))
+        If intAnswer <> MsgBoxResult.Yes Then Exit Sub
+        ' This parses as (From.PType = Current.PType) = True. Different registration types need a
+        ' second confirmation before copying.
+        If PerioCol.Item(strFromID).PType = PerioCol.Item(strCurrent).PType = True Then
+            bOKToCopy = True
+        Else
+            intAnswer = Val(MsgBox(UpgradeSupport.LoadResString("parod_320") & " " & UpgradeSupport.LoadResString("parod_321"), 52))
+            If intAnswer = MsgBoxResult.Yes Then
+                bOKToCopy = True
+            End If
+        End If
+        If bOKToCopy = True Then
+            PerioCol.CopyLatestRegistration(strFromID, strCurrent)
+            ' Redraws after the copy so the copied values show.
+            ShowData(False, True, True, False)
+        End If
+        Exit Sub
+ErrCopyLatestRegistration:
+        ShowMessage(Err, "CopyLatestRegistration")
+    End Sub
+
+    Private Sub mnuFilePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFilePrint.Click, tsPrint.Click
+        PrintView()
+    End Sub
+
+    Private Sub mnuFileCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileCopy.Click, tsCopy.Click
+        CopyLatestRegistration()
+    End Sub
 End Class

@@ -8,6 +8,13 @@ Module modPeriodontal
         op6Point = 6
     End Enum
 
+    ' frmPeriodontal.PrepareTabs' results as tsDeleted_Click reads them: BPerios.GetIDDateEmployeeID3's codes
+    ' (1 records found, 2 none under the filter).
+    Enum enumPrepareTabs
+        NR_NO_PERIODONTITIS = 1
+        NR_ALL_DELETED = 2
+    End Enum
+
     Public Const constActionPerioViewed As Short = 1
     Public Const constActionPerioPrinted As Short = 2
     Public Const constActionPerioDeleted As Short = 3

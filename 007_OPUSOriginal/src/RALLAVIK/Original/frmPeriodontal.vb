@@ -33,6 +33,15 @@ Partial Friend Class frmPeriodontal
 		opExSuppuration = 12
 		opExSubCalculus = 13
 		opExSupraCalculus = 14
+		' Dental findings of another version that GetSurface and ValidateSpeech read; no chart cell of this
+		' version carries them: the next free values.
+		opExExtraction = 15
+		opExCariesDentine = 16
+		opExRoot = 17
+		opExPin = 18
+		opExPontic = 19
+		opExCalculus = 20
+		opExFistula = 21
 	End Enum
 
 
@@ -89,6 +98,121 @@ Partial Friend Class frmPeriodontal
 		' Deselected fires before the new page's Selecting and Selected events, so PreviousTab
 		' holds the page being left.
 		PreviousTab = e.TabPage
+	End Sub
+
+	Private Sub ts7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts7.Click
+		' And binds tighter than Or, so this passes for an open, missing or bridge tooth other
+		' than 0, or for tooth 18 while PLI or GI is examined. The same test guards every toolbar
+		' entry button.
+		If (ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.eGraphUnprotected Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphMissing Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphBridge) And ParodGraph1.intCurrentToothNumber <> 0 Or (ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18 Then
+			ts7.Checked = True
+			Dim dTimer As Object
+			' VB.Timer counts seconds, so the button stays checked for half a second. The UI
+			' thread is busy for that time.
+			dTimer = VB.Timer
+			Do While VB.Timer <= dTimer + 0.5
+			Loop 
+			ts7.Checked = False
+			' 103 is Keys.NumPad7, so this button enters the same key as numeric keypad 7.
+			ValidateKeyPress(103, -1)
+		End If
+	End Sub
+
+	Private Sub ts8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts8.Click
+		If (ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.eGraphUnprotected Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphMissing Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphBridge) And ParodGraph1.intCurrentToothNumber <> 0 Or (ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18 Then
+			ts8.Checked = True
+			Dim dTimer As Object
+			dTimer = VB.Timer
+			Do While VB.Timer <= dTimer + 0.5
+			Loop 
+			ts8.Checked = False
+			' 104 is Keys.NumPad8.
+			ValidateKeyPress(104, -1)
+		End If
+	End Sub
+
+	Private Sub ts9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts9.Click
+		If (ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.eGraphUnprotected Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphMissing Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphBridge) And ParodGraph1.intCurrentToothNumber <> 0 Or (ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18 Then
+			ts9.Checked = True
+			Dim dTimer As Object
+			dTimer = VB.Timer
+			Do While VB.Timer <= dTimer + 0.5
+			Loop 
+			ts9.Checked = False
+			' 105 is Keys.NumPad9.
+			ValidateKeyPress(105, -1)
+		End If
+	End Sub
+
+	Private Sub ts10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts10.Click
+		If (ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.eGraphUnprotected Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphMissing Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphBridge) And ParodGraph1.intCurrentToothNumber <> 0 Or (ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18 Then
+			ts10.Checked = True
+			Dim dTimer As Object
+			dTimer = VB.Timer
+			Do While VB.Timer <= dTimer + 0.5
+			Loop 
+			ts10.Checked = False
+			ValidateKeyPress(Keys.A, -1)
+		End If
+	End Sub
+
+	Private Sub ts11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts11.Click
+		If (ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.eGraphUnprotected Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphMissing Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphBridge) And ParodGraph1.intCurrentToothNumber <> 0 Or (ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18 Then
+			ts11.Checked = True
+			Dim dTimer As Object
+			dTimer = VB.Timer
+			Do While VB.Timer <= dTimer + 0.5
+			Loop 
+			ts11.Checked = False
+			ValidateKeyPress(Keys.B, -1)
+		End If
+	End Sub
+
+	Private Sub ts12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ts12.Click
+		If (ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.eGraphUnprotected Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphMissing Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphBridge) And ParodGraph1.intCurrentToothNumber <> 0 Or (ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18 Then
+			ts12.Checked = True
+			Dim dTimer As Object
+			dTimer = VB.Timer
+			Do While VB.Timer <= dTimer + 0.5
+			Loop 
+			ts12.Checked = False
+			ValidateKeyPress(Keys.C, -1)
+		End If
+	End Sub
+
+	Private Sub tsBlood_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBlood.Click
+		If (ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.eGraphUnprotected Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphMissing Or ParodGraph1.intCurrentStatus = ParodGraph.EnumGraphStatus.EGraphBridge) And ParodGraph1.intCurrentToothNumber <> 0 Or (ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExPLI Or ParodGraph1.intExamineType = ParodGraph.EnumExamine.opExGI) And ParodGraph1.intCurrentToothNumber = 18 Then
+			tsBlood.Checked = True
+			Dim dTimer As Object
+			dTimer = VB.Timer
+			Do While VB.Timer <= dTimer + 0.5
+			Loop 
+			tsBlood.Checked = False
+			' This sends the same key code as ts11; only the second argument differs, 1 instead of
+			' -1.
+			ValidateKeyPress(Keys.B, 1)
+		End If
+	End Sub
+
+	Private Sub tsScaleStart_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsScaleStart.SelectedIndexChanged
+		On Error Resume Next
+
+		'Saving selected value in settings
+		'---------------------------------
+		If bIsFinishLoading Then
+			' The setting stores the combo index, not its text.
+			Me.PerioCol.MyParodSettings.Item(ParodSettings.pocketMeasurmentSystem).Value = Me.tsScaleStart.SelectedIndex
+
+			' The graph scale is set before the redraw, so the redraw uses the new scale.
+			ParodGraph1.ScaleStart = CShort(Me.tsScaleStart.SelectedIndex)
+			ShowData(False, False, True, False)
+
+
+			PerioCol.Setting.SaveSettingGroup(PerioCol.MyParodSettings)
+
+			ParodSetFocus()
+		End If
+
 	End Sub
 End Class
 End Namespace
