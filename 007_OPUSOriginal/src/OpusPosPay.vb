@@ -725,7 +725,7 @@ pppAuthorizeError:
 	''' <param name="EventID">Integer event indicator</param>
 	''' <param name="EventType">Integer event type indicator</param>
 	''' <param name="EventDescr">String that is sent with event</param>
-	Private Sub ppp_HandleEvent(ByVal EventID As Integer, ByVal EventType As Integer, ByVal EventDescr As String)
+	Private Sub ppp_HandleEvent(ByVal EventID As Integer, ByVal EventType As Integer, ByVal EventDescr As String) Handles ppp.HandleEvent
 
 		' Write the received event info to the output list
 		AddEventToList(EventID, EventType, EventDescr)
