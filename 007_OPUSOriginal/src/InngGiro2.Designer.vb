@@ -209,12 +209,14 @@ Partial Class InngGiro2
         AddHandler Me.mEndreForfall.Popup, AddressOf mEndreForfall_Popup
         AddHandler Me.mEndreForfall.Click, AddressOf mEndreForfall_Click
         AddHandler Me.mHistory.Click, AddressOf mHistory_Click
-        ' s8-economy: the payment buttons (RegBet), the list print, and the regress payment OpusGlobal asks for.
+        ' s8-economy: the payment buttons (RegBet), the list print and its Excel export, the reminder run, and the regress payment OpusGlobal asks for.
         AddHandler Me.FullBetPB.Click, AddressOf FullBetPB_Click
         AddHandler Me.DelBetPB.Click, AddressOf DelBetPB_Click
         AddHandler Me.AKontoBetPB.Click, AddressOf AKontoBetPB_Click
         AddHandler Me.TapPB.Click, AddressOf TapPB_Click
         AddHandler Me.cmdPrint.Click, AddressOf cmdPrint_Click
+        AddHandler Me.PurringPB.Click, AddressOf PurringPB_Click
+        AddHandler Me.cmdExcel.Click, AddressOf cmdExcel_Click
         OPUS.Global.OpusGlobal.Instance.RegisterRegressPayment = AddressOf RegisterRegressPayment
     End Sub
 #End Region

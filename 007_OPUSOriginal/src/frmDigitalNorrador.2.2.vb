@@ -369,4 +369,19 @@ Partial Friend Class frmDigitalNorrador
         UpdateTab(index)
 
     End Sub
+    ''' <summary>
+    ''' Both copy buttons follow the KassakompisSettings permission on the Kassakompis entity.
+    ''' </summary>
+    Private Sub SetPermission()
+        'kassakompis
+        PermissionProvider.SetState(cmdCopyFrom, True)
+        PermissionProvider.SetEntity(cmdCopyFrom, OPUS.Main.Entity.Kassakompis)
+        PermissionProvider.SetPermission(cmdCopyFrom, OPUS.Main.Permission.KassakompisSettings)
+
+        PermissionProvider.SetState(cmdCopyTo, True)
+        PermissionProvider.SetEntity(cmdCopyTo, OPUS.Main.Entity.Kassakompis)
+        PermissionProvider.SetPermission(cmdCopyTo, OPUS.Main.Permission.KassakompisSettings)
+
+    End Sub
+
 End Class

@@ -1,4 +1,4 @@
-' Left out (frm* and the *.Competing.vb name): the older copies of frmDigitalNorrador's members, moved unchanged out of frmDigitalNorrador.vb (handlers without Handles, no Sidexis setting) and frmDigitalNorrador.2.vb (handlers without Handles, eCaller.XRayLink); the newer copies in frmDigitalNorrador.2.2.vb and .4.vb build (Handles clauses, the Sidexis unique-id setting read before InitTabs), as do .5.vb's _isFacad and _opusChryptoKey. Only SetPermission builds from .vb: its newer copy (the Kassakompis permission) waits in frmDigitalNorrador.Waiting.vb.
+' Left out (frm* and the *.Competing.vb name): the older copies of frmDigitalNorrador's members, moved unchanged out of frmDigitalNorrador.vb (handlers without Handles, no Sidexis setting) and frmDigitalNorrador.2.vb (handlers without Handles, eCaller.XRayLink); the newer copies in frmDigitalNorrador.2.2.vb and .4.vb build (Handles clauses, the Sidexis unique-id setting read before InitTabs), as do .5.vb's _isFacad and _opusChryptoKey. SetPermission's newer copy (the Kassakompis permission, .2.2.vb) builds since s8-economy; the older one (Clinic, Write) from .vb waits here too.
 Imports OPUS.UI.General
 Imports OPUS.UI.Main
 Imports OPUS.Main
@@ -812,4 +812,15 @@ Partial Friend Class frmDigitalNorrador
         ' Fills in a fixed default DLL path, which the user can still edit.
         txtDefaultFilePathNewPC.Text = "C:\Program Files\Planmeca\Romexis\pmbridge\Program\PmBridge.dll"
     End Sub
+	Private Sub SetPermission()
+		With PermissionProvider
+			.SetState(cmdCopyFrom, True)
+			.SetEntity(cmdCopyFrom, Entity.Clinic)
+			.SetPermission(cmdCopyFrom, Permission.Write)
+			.SetState(cmdCopyTo, True)
+			.SetEntity(cmdCopyTo, Entity.Clinic)
+			.SetPermission(cmdCopyTo, Permission.Write)
+		End With
+	End Sub
+
 End Class

@@ -12,16 +12,6 @@ Partial Friend Class frmDigitalNorrador
 	Dim m_sExeFilter As String
 	Dim m_sDBFilter As String
 
-	Private Sub SetPermission()
-		With PermissionProvider
-			.SetState(cmdCopyFrom, True)
-			.SetEntity(cmdCopyFrom, Entity.Clinic)
-			.SetPermission(cmdCopyFrom, Permission.Write)
-			.SetState(cmdCopyTo, True)
-			.SetEntity(cmdCopyTo, Entity.Clinic)
-			.SetPermission(cmdCopyTo, Permission.Write)
-		End With
-	End Sub
 
 #Region "Windows Form Designer generated code "
 	Friend CommonDialog1Open As System.Windows.Forms.OpenFileDialog

@@ -997,4 +997,101 @@ err_Renamed:
         mnuChangeDueDate_Click(eventSender, eventArgs)
 
     End Sub
+    Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
+
+        Dim bSSN As Boolean
+        Dim bPgBg As Boolean
+        Dim bLev, bShowAmount, bCopy, bPrintFaktura As Boolean
+        Dim djdn As Short
+        Dim PaymentType As EnumPaymentType
+
+        On Error GoTo err_Renamed
+
+        ' Monthly rows carry no invoice IDs, so there is nothing to print.
+        If optShow(1).Checked = True Then Exit Sub
+
+        For djdn = 0 To Me.DV.RowCount - 1
+            If IkkeNull(Me.DV.Rows(djdn).Cells(7).Value) <> "" And Me.DV.Rows(djdn).DefaultCellStyle.BackColor = Color.Gray Then
+
+                ' Assigned before every branch. The FR, DK and fi calls take no invoice ID
+                ' argument.
+                prnFaktId = CInt(Me.DV.Rows(djdn).Cells(7).Value)
+
+                Select Case OpusLang
+                    Case EnumOpusLang.NO
+                        ' The personal number is used only when column 1 holds a positive number
+                        ' and the checkbox is checked.
+                        bSSN = CBool(IIf(Val(Me.DV.Rows(djdn).Cells(1).Value) > 0 And Me.chkSSN.CheckState = 1, True, False))
+                        Select Case Me.cboInvoice.SelectedIndex
+                            ' For NO, combo indexes 1 and 2 print nothing.
+                            Case 1, 2
+                            Case Else
+                                If objWkr.UtsPG = True Then
+                                    bPgBg = True
+                                    bLev = False
+                                    bShowAmount = False
+                                    bCopy = False
+                                    bPrintFaktura = False
+                                    PrintSFaktura(bPgBg, bLev, bSSN, bShowAmount, bCopy, bPrintFaktura)
+                                Else
+                                    bPrintFaktura = True
+                                    bCopy = False
+                                    bShowAmount = True
+                                    bLev = False
+                                    bPgBg = False
+                                    PrintSFaktura(bPrintFaktura, bCopy, bSSN, bShowAmount, bLev, bPgBg)
+                                End If
+                        End Select
+                    Case EnumOpusLang.SE
+                        Select Case Me.cboInvoice.SelectedIndex
+                            Case 1, 2
+                                PrintDFaktura(prnFaktId, 3, "", Nothing, Nothing, 0, False, Nothing)
+                            Case Else
+                                PrintDFaktura(prnFaktId, 1, "", Nothing, Nothing, 0, False, Nothing)
+                        End Select
+                    Case EnumOpusLang.us
+                        Select Case Me.cboInvoice.SelectedIndex
+                            Case 1, 2
+                                PaymentType = EnumPaymentType.opEnumOther
+                                PrintInvoice(prnFaktId, 3, PaymentType, Nothing, 0, Nothing)
+                            Case Else
+                                PaymentType = EnumPaymentType.opEnumOther
+                                PrintInvoice(prnFaktId, 1, PaymentType, Nothing, 0, Nothing)
+                        End Select
+                    Case EnumOpusLang.FR
+                        Select Case Me.cboInvoice.SelectedIndex
+                            Case 1, 2
+                                PrintKwtPartialInvoice(1)
+                            Case Else
+                                PrintKwtInvoice()
+                        End Select
+                    Case EnumOpusLang.DK, EnumOpusLang.fi
+                        Select Case Me.cboInvoice.SelectedIndex
+                            Case 1, 2
+                                PrintKwtPartialInvoice(1)
+                            Case Else
+                                PrintKwtInvoice()
+                        End Select
+                    Case Else
+                        Select Case Me.cboInvoice.SelectedIndex
+                            Case 1, 2
+                                ' This branch passes the patient ID from column 14, not the
+                                ' invoice ID.
+                                PrintDelFaktura(1, Me.DV.Rows(djdn).Cells(14).Value, False)
+                            Case Else
+                                PrintFaktura(Me.DV.Rows(djdn).Cells(14).Value, False)
+                        End Select
+                End Select
+            End If
+        Next
+
+        Exit Sub
+
+err_Renamed:
+        MsgBox("frmUtskriftFakturor: cmdPrint_Click" & vbNewLine & Err.Number & " " & Err.Description, MsgBoxStyle.Exclamation)
+
+    End Sub
+
+
+
 End Class

@@ -2,38 +2,6 @@
 ' Re-checked s7-T (with today's forms in): 4 wait, none compiles yet; first errors: GetColumnSettings, cmdSettings_Click: BC30451 'OpusSettingGroup' is not declared; cmdExcel_Click: BC30451 'ExcelHelper' is not declared; frm_StatusSok_Load: BC30451 'GetColumnSettings' is not declared.
 
 Partial Public Class frm_StatusSok
-    ' From frm_StatusSok.vb: ExcelHelper stands nowhere in 007 or 022 (032's LicenseProfileUI names OPUS.BusinessLogic.Helpers.ExcelHelper, which stands nowhere either)
-  Private Sub cmdExcel_Click(sender As Object, e As EventArgs) Handles cmdExcel.Click
-    Dim datasetName As String
-    If gridSearch.SelectedRows.Count > 0 Then
-      Dim selectedRows As DataTable = CreateDataTableFromSelectedRowsInGrid(gridSearch, "selectedRowsTable")
-      If myDS.Tables.Contains(selectedRows.TableName) Then
-        myDS.Tables.Remove(selectedRows.TableName)
-      End If
-      myDS.Tables.Add(selectedRows)
-      datasetName = selectedRows.TableName
-    Else
-      datasetName = "test"
-    End If
-    If (Not myDS.Tables(datasetName) Is Nothing) Then
-      ' Works on a copy so renaming columns to header texts leaves myDS unchanged.
-      Dim copy As DataTable = myDS.Tables(datasetName).Copy()
-      ' The "test" table has every print column, and trimming keeps only those in the current
-      ' layout. The selection table is already built from rowStyles.
-      If datasetName = "test" Then TrimTestDataTable(copy)
-
-      For Each style As Main.RowStyle In rowStyles
-        copy.Columns(style.DataField).ColumnName = style.HeaderText
-      Next
-      Dim s As New SaveFileDialog
-      s.Filter = "Excel XML|*.xml"
-      s.FileName = "result"
-      If s.ShowDialog() = DialogResult.OK Then
-        Dim writer As New System.IO.StreamWriter(s.FileName)
-        ExcelHelper.ToExcel(copy, s.FileName, writer)
-      End If
-    End If
-  End Sub
     ' From frm_StatusSok.vb: OpusSettingGroup.PatientDefaults and OtherSettings.SearchCriteria_ColumnVisibility stand nowhere (no seed names their group or code)
   Private Sub cmdSettings_Click(sender As Object, e As EventArgs) Handles cmdSettings.Click
     Dim settingGroup As General.GroupSetting

@@ -344,7 +344,11 @@ namespace OPUS.Rome.Service
             XTYPE_SINGLE,
             XTYPE_STRING,
             XTYPE_STRINGCASESENSITIVE,
-            XTYPE_NUMBER
+            XTYPE_NUMBER,
+            // 007's frmHenvList sorts its date columns and its text columns in the current culture (s8-economy): the date
+            // and text types, which QuickSort already compares by value and as text ignoring case.
+            AT_XDATE_CURRENT_CULTURE = XTYPE_DATE,
+            AT_XSTRING_CURRENT_CULTURE = XTYPE_STRING
         }
 		#endregion sub structures
 	}

@@ -799,6 +799,9 @@ namespace OPUS.Main
         TrygdeSoknad = 1481,
         // 007's frmSpectra (the Spectracard terminal dialog, s8-economy) ties its buttons to Faktura: the invoice entity (Invoice)
         // under its Norwegian name.
-        Faktura = Invoice
+        Faktura = Invoice,
+        // 007's frmDigitalNorrador (s8-economy) ties its copy buttons to the cash-register companion's settings (Kassakompis);
+        // no seed or upgrade step registers it: new (a number well clear of the last one).
+        Kassakompis = 1491
     }
 }

@@ -266,6 +266,14 @@ namespace OPUS.Main
 
     [Serializable]
     [Flags]
+    // The automatic economy exports 007's frmOmsetn runs (RunAutomaticEcoReport: the SIE export, Sweden's, and the
+    // Bellaren export); written from that caller, numbered in order of first use (s8-economy).
+    public enum AutoEcoExport
+    {
+        SieExport = 0,
+        Bellaren = 1
+    }
+
     public enum MinorApplicationType
     {
         None = 0,
@@ -528,6 +536,8 @@ namespace OPUS.Main
         EconomyTypeBrilato = WRITE,
         // 007's UpgradeSupport asks for the write right under its Norwegian name.
         SKRIVE = WRITE,
+        // 007's frmDigitalNorrador (s8-economy) asks the cash-register companion's settings right: changing settings, Modify.
+        KassakompisSettings = Modify,
         // Read by 006's DeviationStatisticsViewModel (exporting deviations): every bit of the short is taken, so the
         // right to run the export is the execute-type right, Yes (as Execute).
         Export = Yes,
