@@ -275,7 +275,9 @@ namespace OPUS.UI.General
 		BillPrinterStandardA4 = Invoice, BillPrinterStandardA5 = Receipt, Samlingsrakning = GatheredInvoice,
 		SPurringReport = Invoice, PurrePrint = Invoice, IsPayBill = Invoice, PrintTestRejected = Invoice,
 		PrintOriginalTestRejectedIfAlreadyPrinted = Invoice, VisiblePrinting = Invoice, Prompt = PrintPreview,
-		ReReport = Standard, Setup = Standard, GENERAL = Standard
+		ReReport = Standard, Setup = Standard, GENERAL = Standard,
+		// 007's BetAvt prints the payment plan's grid (rptTrueDBGrid) with it: a plain report, the Standard profile.
+		opBetalingsplan = Standard
 	}
 
 	/// <summary>

@@ -350,7 +350,10 @@ namespace OPUS.Main
         Tannlege = Dentist,
         // 007's modFaktura.GenerateReportTextQuery (s8-economy) takes the company's own report texts in Norwegian in this minor
         // type, the rule rptTilbud keeps for TannlegeOPUS: the same type.
-        OPUSKunde = TannlegeOPUS
+        OPUSKunde = TannlegeOPUS,
+        // 007's BetAvt (s8-economy) prints the payment plan's part invoices with the credit-information prints
+        // (PrintSDelFakturaKI) in this minor type, the rule the payment list keeps for Kredittinformasjon: the same type.
+        OpusKrone = Kredittinformasjon
     }
 
     [Serializable]
