@@ -712,6 +712,7 @@ namespace OPUS.Main
             this.mnuPayableSurvey.ShortcutKeys = ((System.Windows.Forms.Keys)((System.Windows.Forms.Keys.R | System.Windows.Forms.Keys.Control)));
             this.mnuPayableSurvey.Size = new System.Drawing.Size(248, 22);
             this.mnuPayableSurvey.Text = "Payable Survey";
+            this.mnuPayableSurvey.Click += new System.EventHandler(this.mnuPayableSurvey_Click);
             // mnuPatientBalanceReport
             this.mnuPatientBalanceReport.Name = "mnuPatientBalanceReport";
             this.mnuPatientBalanceReport.Size = new System.Drawing.Size(248, 22);

@@ -56,5 +56,27 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        private void OpenOutstandingSurvey(bool isStartedFromElderix)
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetOutstandingSurvey(isStartedFromElderix);
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
+        private void mnuPayableSurvey_Click(object sender, EventArgs e)
+        {
+            OpenOutstandingSurvey(false);
+        }
     }
 }
