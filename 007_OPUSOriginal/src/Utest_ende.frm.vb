@@ -1028,4 +1028,116 @@ VisErr:
     Private Sub Utestående_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Call OpusGlobal.Instance.ElderixMinimizeOpusToTaskBar(IsStartedFromElderix)
     End Sub
+    ''' <summary>
+    ''' Widths are widened for print and written back from the saved values afterwards. For example,
+    ''' column 0 goes from 218 to 441 and the others from 80 to 130.
+    ''' </summary>
+    Private Sub reportClaimFKPrint()
+        Dim myWorkReportForklStatus As New rptTrueDBGrid
+        Dim width0 As Integer = SS.Splits(0).DisplayColumns.Item(0).Width
+        Dim width1 As Integer = SS.Splits(0).DisplayColumns.Item(1).Width
+        Dim width2 As Integer = SS.Splits(0).DisplayColumns.Item(2).Width
+        Dim width3 As Integer = SS.Splits(0).DisplayColumns.Item(3).Width
+
+        SS.Splits(0).DisplayColumns.Item(0).Width = width0 + 223
+        SS.Splits(0).DisplayColumns.Item(1).Width = width1 + 50
+        SS.Splits(0).DisplayColumns.Item(2).Width = width2 + 50
+        SS.Splits(0).DisplayColumns.Item(3).Width = width3 + 50
+
+        myWorkReportForklStatus.lblHeader.Text = LoadResString("frmClaimFK_FK65Plus_Patient")
+        myWorkReportForklStatus.P1.Text = CType(_opusGlobal.ActiveEmployee, EmployeeBase).DisplayedTitleFirstNameLastName
+        myWorkReportForklStatus.P1.Width = 4
+        myWorkReportForklStatus.P1.Top = myWorkReportForklStatus.P1.Top - 1.5
+        myWorkReportForklStatus.P2.Text = CType(_opusGlobal.ActiveBusiness, Data.Main.Actor).Address1
+
+        myWorkReportForklStatus.P2.Width = 4
+        myWorkReportForklStatus.P2.Top = myWorkReportForklStatus.P2.Top - 1.5
+        myWorkReportForklStatus.P3.Text = LoadResString(2525) & CType(_opusGlobal.ActiveBusiness, MainActor).OrgNo & ", " & CType(_opusGlobal.ActiveBusiness, MainActor).DisplayedName
+
+        myWorkReportForklStatus.P3.Width = 4
+        myWorkReportForklStatus.P3.Top = myWorkReportForklStatus.P3.Top - 1.5
+        myWorkReportForklStatus.D2.Text = LoadResString("str5178") & ": " & CType(_opusGlobal.ActiveBusiness, BusinessBase).CostNo
+        myWorkReportForklStatus.D2.Font = New Font(myWorkReportForklStatus.D2.Font, FontStyle.Bold)
+
+        myWorkReportForklStatus.D2.Width = 4
+        myWorkReportForklStatus.D2.Top = myWorkReportForklStatus.D2.Top - 1.5
+        myWorkReportForklStatus.D3.Text = "Datum t o m: " & Date.Today.ToShortDateString
+        myWorkReportForklStatus.D3.Width = 4
+        myWorkReportForklStatus.D3.Top = myWorkReportForklStatus.D3.Top - 1.5
+        myWorkReportForklStatus.D4.Text = LoadResString(4303) & ": " & Date.Today.ToShortDateString
+        myWorkReportForklStatus.D4.Width = 4
+        myWorkReportForklStatus.D4.Top = myWorkReportForklStatus.D4.Top - 1.5
+        myWorkReportForklStatus.ReportHeader.Height = 1.5
+        myWorkReportForklStatus.bShowPageNo = True
+        myWorkReportForklStatus.Grid = SS
+        myWorkReportForklStatus.bAlignCenter = True
+
+        Call PrintUI.PrintReport(myWorkReportForklStatus, PrintType.Printout)
+
+        SS.Splits(0).DisplayColumns.Item(0).Width = width0
+        SS.Splits(0).DisplayColumns.Item(1).Width = width1
+        SS.Splits(0).DisplayColumns.Item(2).Width = width2
+        SS.Splits(0).DisplayColumns.Item(3).Width = width3
+        Me.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' For paper the caller adds and removes the footer totals. For PDF this method adds total rows
+    ''' itself, only after the save dialog returns OK.
+    ''' </summary>
+    Private Sub PrintReport(ByRef expType As ExportType)
+        Dim gInst As OpusGlobal = OpusGlobal.Instance
+        Dim RptUt As New rptTrueDBGrid
+        Dim DatoStr As String
+        RptUt.P1.Text = _header
+        RptUt.P1.Top = RptUt.P1.Top - 1.5
+        RptUt.P2.Text = gInst.ActiveBusiness.DisplayedName & " " & LoadResString(2525) & gInst.ActiveBusiness.OrgNo
+        RptUt.P2.Width = 4
+        RptUt.P2.Top = RptUt.P2.Top - 1.5
+        RptUt.P3.Text = gInst.ActiveEmployee.DisplayedName
+
+        RptUt.P3.Width = 4
+        RptUt.P3.Top = RptUt.P3.Top - 1.5
+        RptUt.D2.Text = LoadResString(4303) & ": " & Date.Today.ToShortDateString
+        RptUt.D2.Top = RptUt.D2.Top - 1.5
+        DatoStr = ""
+        ' The picker text is printed only when the picker is visible, matching GetEcoData, which
+        ' uses today when it is hidden.
+        If SSDate.Visible = True Then
+            DatoStr = SSDate.Text
+        Else
+            DatoStr = Today.ToString
+        End If
+        RptUt.D3.Text = LoadResString(4304) & ": " & DatoStr
+        RptUt.D3.Top = RptUt.D3.Top - 1.5
+        RptUt.ReportHeader.Height = 1.5
+        RptUt.bShowPageNo = True
+        RptUt.Grid = SS
+        RptUt.bAlignCenter = True
+        Select Case expType
+            Case Utestående.ExportType.Paper
+                PrintUI.PrintReport(RptUt, PrintType.Printout)
+            Case Utestående.ExportType.PDF
+                ' Default name is the form title followed by the date as yyyy-MM-dd.
+                Me.SaveFileDialogPDF.FileName = Me.Text + " " + DateTime.Now.ToString("yyyy-MM-dd") + ".pdf"
+                If Me.SaveFileDialogPDF.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                    Try
+                        ' The totals become real rows before Run so they print in the PDF. They
+                        ' are removed and widths reset afterwards.
+                        Me.CreateTotalSumRows(expType)
+                        Dim PdfReport As New DataDynamics.ActiveReports.Export.Pdf.PdfExport()
+                        PdfReport.Version = DataDynamics.ActiveReports.Export.Pdf.PdfVersion.Pdf13
+                        RptUt.Document.Printer.PaperKind = Drawing.Printing.PaperKind.A4
+
+                        RptUt.Run()
+                        PdfReport.Export(RptUt.Document, SaveFileDialogPDF.FileName)
+                        Me.DeleteTotalSumRows(expType)
+                        Me.ResizeCols()
+                    Catch ex As Exception
+                        HandleError(ex)
+                    End Try
+                End If
+        End Select
+    End Sub
+
 End Class

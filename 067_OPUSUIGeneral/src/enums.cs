@@ -277,7 +277,9 @@ namespace OPUS.UI.General
 		PrintOriginalTestRejectedIfAlreadyPrinted = Invoice, VisiblePrinting = Invoice, Prompt = PrintPreview,
 		ReReport = Standard, Setup = Standard, GENERAL = Standard,
 		// 007's BetAvt prints the payment plan's grid (rptTrueDBGrid) with it: a plain report, the Standard profile.
-		opBetalingsplan = Standard
+		opBetalingsplan = Standard,
+		// 007's outstanding invoices (Utestående) print their grid with it: a plain report, the Standard profile.
+		Printout = Standard
 	}
 
 	/// <summary>
