@@ -1,5 +1,6 @@
 ' Left out: members moved unchanged out of FKassen.3.vb, .4.vb and .5.vb; they wait for what stands nowhere (FKassen.TVRDrawDynamic99, Svensk.TVRBasProtProt65) and for left-out code (Svensk.TVRHelpSumJTOT in Svensk.4.vb, modFaktura.PrintTVR99 in modFaktura.9.Forms.vb).
 ' Re-checked s7-T (with today's forms in): 5 wait, none compiles yet; first errors: LoadForm, cboFordelning_SelectedIndexChanged: BC30451 'TVRDrawDynamic99' is not declared; TVRDebitJournal: BC30451 'PrintTVR99' is not declared; FKassen_Load: BC30451 'LoadForm' is not declared; cmdDebiter_Click: BC30451 'TVRDebitJournal' is not declared.
+' Re-checked s8-economy: TVRDebitJournal and cmdDebiter_Click came back (FKassen.5.vb; Service.GetSETVRForm with them). LoadForm, cboFordelning_SelectedIndexChanged wait: BC30451 'TVRDrawDynamic99' is not declared (stands nowhere); FKassen_Load calls LoadForm.
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic

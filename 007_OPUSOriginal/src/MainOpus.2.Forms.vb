@@ -1,6 +1,7 @@
 ' Left out: members moved unchanged out of MainOpus.2.vb; they wait for the forms/reports Avtrykk, InngGiro2, frmOmsetn (issues 14, 15); members of left-out code ComputerID, PrintCAT, PrintInvoice, PrintKvitteringIs, PrintMiniCAT, PrintMiniKvittering, PrintMiniKvitteringIs; what stands nowhere: DoRefreshDentalForms.
 ' Re-checked s6-e4 (s7-I: StartBetaling builds again with frmFaktKont and stands in MainOpus.2.vb; the receipt prints PrintKvitteringIs/PrintMiniKvittering/PrintMiniKvitteringIs build now): StartDagsoppgjør waits for frmOmsetn, LagKvittering for PrintSKvitto.
 ' Re-checked s7-T: StartDagsoppgjør (frmOmsetn builds; MainOpus.2.vb) came back. 1 wait; first errors: LagKvittering: BC30451 'PrintSKvitto' is not declared.
+' Re-checked s8-economy: LagKvittering waits for PrintKvittering and PrintSKvitto (stand nowhere) and modCAT's PrintCAT/PrintMiniCAT (modCAT.Forms.vb: Journal.SlettLinje).
 Imports OPUS.UI.General
 Imports OPUS.Global
 

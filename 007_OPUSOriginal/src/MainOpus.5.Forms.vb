@@ -1,5 +1,6 @@
 ' Left out: members moved unchanged out of MainOpus.5.vb; they wait for the forms/reports InngGiro2, frmRptFDoctorCert2 (issues 14, 15).
 ' Re-checked s7-T (with today's forms in): 11 wait, none compiles yet; first errors: field:End If, field:End If ...: BC30087 'End If' must be preceded by a matching 'If'; field:callerForm.Close(), field:AddHandler Application.Idle, dlg: BC30188 Declaration expected; EnterManualPayment: BC30002 Type 'frmPosPayCardSelection' is not defined; StartFDoctorCert: BC30002 Type 'frmRptFDoctorCert' is not defined; 3 more with other first errors.
+' Re-checked s8-economy: CloseFaktBetForm, EnterManualPayment, CardPaymentPatientWarning came back (RegBet, frmPosPayCardSelection written; MainOpus.5.vb). StartFDoctorCert waits: BC30002 Type 'frmRptFDoctorCert' is not defined (the Finnish doctor's certificate, stands nowhere).
 Imports ADODB
 Imports Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General

@@ -1,5 +1,6 @@
 ' Left out: members moved unchanged out of Utestående's pieces; each waits for what the note above it names (its first error).
 ' Re-checked s7-T (with today's forms in): 11 wait, none compiles yet; first errors: PrintReport, reportClaimFKPrint: BC30456 'Printout' is not a member of 'PrintType'; ActiveEmployeeChanged, New: BC30451 'SetPermissions' is not declared; SetPermissions: BC30456 'Order' is not a member of 'Entity'; Vis: BC30451 'BelopTOppgjor' is not declared; 5 more with other first errors.
+' Re-checked s8-economy: PrintReport and reportClaimFKPrint came back (067 PrintType.Printout; Utest_ende.frm.vb). 9 wait; first errors: Vis: BC30451 'BelopTOppgjor', TilsagnsDato, PatientHasTVR stand nowhere (the claim sums per patient); SetPermissions: Entity.Order, Permission.ItemApprove/ItemApprove_Link stand nowhere; New, ActiveEmployeeChanged, VelgPB_Click, UtskriftPB_Click, DagUtskr, btnExportToPDF_Click, Utestående_SizeChanged call these.
 Option Strict Off
 Option Explicit On
 

@@ -1,6 +1,7 @@
 ' Left out: members moved unchanged out of frmOmsetn's pieces; they wait for what each one's note names.
 ' AutomaticEcoReport/RunAutomaticEcoReport: the export kinds OPUS.Main.AutoEcoExport (SieExport, Bellaren) stand nowhere, and nothing calls RunAutomaticEcoReport.
 ' Re-checked s7-T: SettOvfFil (frmOmsetn.9.vb) and cmdSettings_Click (frmOmsetn.frm.vb) came back. 45 wait; first errors: CreateSIE, PerformAgressoExport, PrepareSIE ...: BC30451 'HentData' is not declared; Utskrift, ToolStripMenuLandscape_Click, ToolStripMenuHorizontal_Click: BC30057 Too many arguments to 'Private Sub Utskrift(ByRef bExportEvlevan As Boolean)'; FellesOpt_CheckedChanged, KlinikkOpt_CheckedChanged, EgetOpt_CheckedChanged: BC30451 'SetPermissions' is not declared; RunAutomaticEcoReport, AutomaticEcoReport: BC30002 Type 'OPUS.Main.AutoEcoExport' is not defined; Omsetn_Load, cmdHistorik_Click: BC30002 Type 'frmOverfor' is not defined; CreateSIEFromSExport: BC30456 'Path' is not a member of 'SettingType'; 27 more with other first errors; IsInvoiceWithinPeriod (frmOmsetn.17.vb): BC30451 'DatabaseFactory' is not declared there.
+' Re-checked s8-economy: 022 OPUS.Main.AutoEcoExport written (SieExport, Bellaren); RunAutomaticEcoReport/AutomaticEcoReport still wait for what AutomaticEcoReport calls (HentData and the exports, below).
 Option Strict Off
 Option Explicit On
 

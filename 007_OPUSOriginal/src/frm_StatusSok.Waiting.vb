@@ -1,5 +1,6 @@
 ' Left out: members moved unchanged out of frm_StatusSok.vb; each waits for what its note names.
 ' Re-checked s7-T (with today's forms in): 4 wait, none compiles yet; first errors: GetColumnSettings, cmdSettings_Click: BC30451 'OpusSettingGroup' is not declared; cmdExcel_Click: BC30451 'ExcelHelper' is not declared; frm_StatusSok_Load: BC30451 'GetColumnSettings' is not declared.
+' Re-checked s8-economy: cmdExcel_Click came back (022 ExcelHelper written). GetColumnSettings, cmdSettings_Click wait: OpusSettingGroup.PatientDefaults and OtherSettings.SearchCriteria_ColumnVisibility stand nowhere (no seed names them); frm_StatusSok_Load calls GetColumnSettings.
 
 Partial Public Class frm_StatusSok
     ' From frm_StatusSok.vb: OpusSettingGroup.PatientDefaults and OtherSettings.SearchCriteria_ColumnVisibility stand nowhere (no seed names their group or code)

@@ -1,5 +1,6 @@
 ' Left out: members moved unchanged out of modCAT.vb; they wait for the forms/reports Journal, rptMinikvittering, rptShopReceipt (issues 14, 15); members of left-out code FinnPoststed, PasVelg, PrintReport, Purchase, PurchaseManual, Refund, SetPosRef.
 ' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: PrintMiniCAT, PrintCAT: BC30456 'SlettLinje' is not a member of 'Journal'; RegCAT: BC30002 Type 'frmPosPayCardSelection' is not defined.
+' Re-checked s8-economy: RegCAT came back (frmPosPayCardSelection written; modCAT.vb). PrintCAT, PrintMiniCAT wait: BC30456 'SlettLinje' is not a member of 'Journal' (Journal.Gaps.vb).
 Imports OPUS.UI.General
 Imports OPUS.UI.Main
 Imports OPUS.[Global]

@@ -1,5 +1,6 @@
 ' Left out: members moved unchanged out of modPrintOuts.vb; they wait for the forms frm_Tekniker, frm_TraumeD, frm_TraumeU, frm_rptJournal (issue 14; PrintEpicrisisEndo and PrintReferrals stand in modPrintOuts.vb again since HenvNy and frm_rptEndo build, s7-b); members of left-out code PrintEpicrisis2, PrintParod, modGeneral.PrintReport; OpusSettingCategory/OpusSettingNumber and PrintType.GENERAL stand nowhere.
 ' Re-checked s7-T: PrintTraumaSchemeCompleted, PrintTraumaSchemeDiagnosis and PrintTraumaScheme (modPrintOuts.vb) came back. 5 wait; first errors: PrintEpicrisisGeneral: BC30451 'OpusSettingCategory' is not declared; PrintJourn: BC30002 Type 'frm_rptJournal' is not defined; PrintPatientInfo: BC30455 Argument not specified for parameter 'preview' of 'Public Sub PrintReport(reportId As Integer, reportType As Short, preview As Boolean)'; PrintEpicrisis: BC30451 'PrintEpicrisisGeneral' is not declared; PrintPUL: BC30451 'PrintPatientInfo' is not declared.
+' Re-checked s8-economy: PrintPatientInfo came back (through PrintUI.PrintReport; modPrintOuts.vb). PrintJourn waits for frm_rptJournal, PrintEpicrisisGeneral for OpusSettingCategory/OpusSettingNumber, PrintPUL for PrintParod (stand nowhere); PrintEpicrisis calls PrintEpicrisisGeneral.
 Imports System.Data.SqlClient
 Imports OPUS.BusinessLogic
 Imports OPUS.Data.Main
