@@ -174,7 +174,7 @@ Friend Class frmDKdanmark
 
 				arrGrid(lngRecNo, ColPID) = CInt(rsTemp.Fields("PID").Value)
 				arrGrid(lngRecNo, colName) = rsTemp.Fields("Navn").Value & " " & rsTemp.Fields("Fornavn").Value
-				arrGrid(lngRecNo, colCPR) = DKCreateCPR(rsTemp.Fields("FDato"), rsTemp.Fields("persnr"))
+				arrGrid(lngRecNo, colCPR) = DKCreateCPR(rsTemp.Fields("FDato").Value, rsTemp.Fields("persnr").Value)
 				arrGrid(lngRecNo, colYdelse) = DataKonv.IkkeNullTall(rsTemp.Fields("Ydelse"))
 				' For these Ydelse codes, Antal is the summed codex when present, otherwise the
 				' row count.

@@ -832,6 +832,7 @@ namespace OPUS.Main
             this.mnuDanmark.Size = new System.Drawing.Size(248, 22);
             this.mnuDanmark.Text = "&Danmark";
             this.mnuDanmark.Visible = false;
+            this.mnuDanmark.Click += new System.EventHandler(this.mnuDanmark_Click);
             // menuPrint
             this.menuPrint.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
             this.mnuPrescription,

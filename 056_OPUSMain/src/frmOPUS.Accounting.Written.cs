@@ -78,5 +78,22 @@ namespace OPUS.Main
         {
             OpenOutstandingSurvey(false);
         }
+
+        private void mnuDanmark_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+                Form newForm = ClassicServiceObject.GetDKDanmarkForm();
+                if (newForm != null)
+                {
+                    this.OpenForm(newForm, false, false, true);
+                }
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -57,6 +57,8 @@ namespace OPUS.UI.General
 		TextWithoutNumber = General, FTcur = General,
 		// The names 007's frmAutoRead and frmSpectra designers pass; likewise General.
 		UndefinedNegativ = General, NVarChar = General,
+		// frmDKdanmark's designer passes Str: a string field (the String rule).
+		Str = String,
 		// The names 007's setup and survey forms pass (frmTimepriser, CfgSkolekrets, frm_rptTekster, frmdeftrygd,
 		// frmPasientStat, frmUtskriftFakturor, frmOmsetn2, frmOpJour); likewise General.
 		NotSet = General, STRING_TYPE = General, Check = General, All = General, ftCharacter = General, NamedList = General,

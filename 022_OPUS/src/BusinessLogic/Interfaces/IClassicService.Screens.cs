@@ -82,5 +82,7 @@ namespace OPUS.BusinessLogic.Interfaces
         bool OKToOpenBalance(short loadType);
         System.Windows.Forms.Form GetChildDentalCareForm();
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
+        // s8-economy: the Accounting menu's Danmark (056 mnuDanmark) opens 007's frmDKdanmark through it.
+        System.Windows.Forms.Form GetDKDanmarkForm();
     }
 }
