@@ -823,6 +823,9 @@ namespace OPUS.Main
         // PSU) only with read access to these; no seed or upgrade step registers them: new (numbers well clear of the last).
         PasientSamtale = 1511,
         PasientProsedyre = 1512,
-        PasientUndersokelse = 1513
+        PasientUndersokelse = 1513,
+        // 007's frmDigitalNorrador (s8-economy) ties its copy buttons to the cash-register companion's settings (Kassakompis);
+        // no seed or upgrade step registers it: new (a number well clear of the last one).
+        Kassakompis = 1491
     }
 }

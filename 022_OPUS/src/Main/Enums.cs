@@ -287,6 +287,14 @@ namespace OPUS.Main
 
     [Serializable]
     [Flags]
+    // The automatic economy exports 007's frmOmsetn runs (RunAutomaticEcoReport: the SIE export, Sweden's, and the
+    // Bellaren export); written from that caller, numbered in order of first use (s8-economy).
+    public enum AutoEcoExport
+    {
+        SieExport = 0,
+        Bellaren = 1
+    }
+
     public enum MinorApplicationType
     {
         None = 0,
@@ -374,7 +382,10 @@ namespace OPUS.Main
         Project = DentalCare,
         // 055's frmAppointments reads the clinic's own card texts in the Danish installation of this type; its sibling
         // frmBooking reads them for the Danish Opus installation: the Opus type.
-        Digitalrøntgen = Opus
+        Digitalrøntgen = Opus,
+        // 007's BetAvt (s8-economy) prints the payment plan's part invoices with the credit-information prints
+        // (PrintSDelFakturaKI) in this minor type, the rule the payment list keeps for Kredittinformasjon: the same type.
+        OpusKrone = Kredittinformasjon
     }
 
     [Serializable]
@@ -580,6 +591,8 @@ namespace OPUS.Main
         EconomyTypeBrilato = WRITE,
         // 007's UpgradeSupport asks for the write right under its Norwegian name.
         SKRIVE = WRITE,
+        // 007's frmDigitalNorrador (s8-economy) asks the cash-register companion's settings right: changing settings, Modify.
+        KassakompisSettings = Modify,
         // Read by 006's DeviationStatisticsViewModel (exporting deviations): every bit of the short is taken, so the
         // right to run the export is the execute-type right, Yes (as Execute).
         Export = Yes,

@@ -93,5 +93,7 @@ namespace OPUS.BusinessLogic.Interfaces
         void PrintIA050622();
         void PrintIA050622_09();
         void PrintIA050622_10();
+        // s8-economy: the Accounting menu's Danmark (056 mnuDanmark) opens 007's frmDKdanmark through it.
+        System.Windows.Forms.Form GetDKDanmarkForm();
     }
 }
