@@ -275,17 +275,6 @@ namespace OPUS.Main
             OpenReportTexts();
         }
 
-        /// <summary>Accounting > Outstanding invoices: 007's survey of outstanding invoices (Service.GetOutstandingSurvey).</summary>
-        private void mnuPayableSurvey_Click(object sender, EventArgs e)
-        {
-            OpenOutstandingSurvey(false);
-        }
-
-        private void OpenOutstandingSurvey(bool isStartedFromElderix)
-        {
-            OpenClassicForm(() => ClassicServiceObject.GetOutstandingSurvey(isStartedFromElderix));
-        }
-
         /// <summary>Options - All providers > Users and User groups: 032's user and user-group registers.</summary>
         private void mnuUserManager_Click(object sender, EventArgs e)
         {
