@@ -4,6 +4,7 @@ using System.Linq;
 using System.Text;
 using System.Data;
 using OPUS.BusinessLogic;
+using OPUS.Main;
 
 namespace OPUS.DataAccess
 {
@@ -140,7 +141,7 @@ namespace OPUS.DataAccess
             // Registers the BookingObject entity in the predefined PermissionEntity data using the
             // enum's hash code as the key.
             DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"],
-                Main.Entity.BookingObject.GetHashCode(), true);
+                OPUS.Main.Entity.BookingObject.GetHashCode(), true);
         }
 
         [OpusDB(1791, OpusAppVer.Opus70, 1791)]

@@ -569,5 +569,13 @@ namespace OPUS.DataAccess
         #endregion
 
         #endregion
+
+        [OpusDB(1898, OpusAppVer.Opus70, 1898, OPUS.Main.OpusBuild.General)]
+        public void Update1898()
+        {
+            Supply sup = new Supply(this.MSSQLDM.LoginInfo.DBCulture);
+            sup.LoginInfo = this.MSSQLDM.LoginInfo;
+            sup.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.UpdateEmptyValues);
+        }
     }
 }

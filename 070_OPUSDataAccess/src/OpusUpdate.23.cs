@@ -128,8 +128,114 @@ UPDATE Insurance
         /// manager type.
         /// </summary>
 
+        [OpusDB((short)3023, OpusAppVer.Opus71, (short)3023, OPUS.Main.OpusBuild.Denmark)]
+        public void Update3023()
+        {
+            var supply = new Supply(MSSQLDM.LoginInfo.DBCulture)
+            {
+                LoginInfo = MSSQLDM.LoginInfo
+            };
 
+            supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.kAddNonExistingTreatmentRows);
+            supply.SpecialFunctionUpdatePlannedCompleted(eSpecialFunctionUpdateOption.kAddNonExistingTreatmentRows);
+            var pricelist_guids = new List<string>() { "2EF1424A-1D0D-4C79-8E1C-75D9E73C9EF4" };
+            var treatment_guid = "EFEDFCF7-D4D6-4B95-A35E-ACACFE3D82D9";
+            // The m suffix keeps the value a decimal, so 2026.01 is held exactly, without binary
+            // rounding.
+            decimal fee = 2026.01m;
+            // Applies one fee to one treatment across the listed price lists. Update3100 does the
+            // same with two lists.
+            supply.AdjustAfterUpdateOfFkPriceList(pricelist_guids, fee, treatment_guid);
+        }
+        [OpusDB((short)3031, OpusAppVer.Opus71, (short)3031, OPUS.Main.OpusBuild.Denmark)]
+        public void Update3031()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kWeb_MaxNstAppointmentDuration, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kRemovable_StartWeek, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kRemovable_EndWeek, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kRemovable_StartDay, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kRemovable_EndDay, true);
+        }
+        [OpusDB((short)3038, OpusAppVer.Opus71, (short)3038, OPUS.Main.OpusBuild.Iceland)]
+        public void Update3038()
+        {
+            // The IF NOT EXISTS guard makes this insert repeatable. The price row must exist
+            // before it is added to the new price list at the end of this step.
+            string sqlCreateTreatment219 = @"
+IF NOT EXISTS(SELECT PriceGUID FROM Price WHERE PriceGUID = 'f97c90f2-c514-4c16-b3c3-93e3461583bd')
+    INSERT INTO Price (PriceGUID, Business_ID, Enterprise_ID, VAT_ID, PriceGroup_ID, ValidSurfaces, ValidQuantities, PriceName, PriceCode, [Description], ActivePrice)
+    VALUES ('f97c90f2-c514-4c16-b3c3-93e3461583bd', null, null, null, null, 0, 1, '', '3090', '(309) Endurmat/eftirfylgni að lokinni rótarholsaðgerð/rótarendaaðgerð', 1);";
+            MSSQLDM.ExecuteSQLWithDBEvent(sqlCreateTreatment219);
 
+            var supply = new Supply(MSSQLDM.LoginInfo.DBCulture)
+            {
+                LoginInfo = MSSQLDM.LoginInfo
+            };
 
+            // The social insurance, sjukra and new-treatment updates run only while this price
+            // list is missing, so a database that already has it skips all three.
+            if (!supply.SpecialFunctionHasPriceList("3A3237BB-927C-4DD6-BE86-E4144F1EA3C0"))
+            {
+                supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.kAddNonExistingTreatmentRows);
+                supply.SpecialFunctionUpdateSjukra("3A3237BB-927C-4DD6-BE86-E4144F1EA3C0");
+                supply.SpecialFunctionAddNewTreatments(eSpecialFunctionUpdateOption.kAddNonExistingTreatmentRows);
+            }
+
+            if (!supply.SpecialFunctionHasPriceList("90293AE4-B4AC-4391-BFE4-0C2745FEDEC5"))
+            {
+                var dateNew = new DateTime(2026, 1, 1);
+                // The last argument is the GUID tested above, so once this list exists a rerun
+                // skips the block.
+                supply.CreateNewPriceListWithSjukraTaxes("7FAA429D-196E-438F-814E-575F3D273A5D", "3A3237BB-927C-4DD6-BE86-E4144F1EA3C0", "SÌ 1.1.26", dateNew, "90293AE4-B4AC-4391-BFE4-0C2745FEDEC5");
+                supply.SpecialFunctionAddNewTreatmentToNewPriceList("90293AE4-B4AC-4391-BFE4-0C2745FEDEC5", "F97C90F2-C514-4C16-B3C3-93E3461583BD");
+            }
+        }
+        [OpusDB((short)3050, OpusAppVer.Opus71, (short)3050, OPUS.Main.OpusBuild.General)]
+        public void Update3050()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_FollowUpProtocol, true);
+        }
+        [OpusDB((short)3053, OpusAppVer.Opus71, (short)3053, OPUS.Main.OpusBuild.General)]
+        public void Update3053()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_ParentalResponsibilityType, true);
+        }
+        [OpusDB((short)3055, OpusAppVer.Opus71, (short)3055, OPUS.Main.OpusBuild.General)]
+        public void Update3055()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_IsBookable, true);
+        }
+        [OpusDB((short)3056, OpusAppVer.Opus71, (short)3056, OPUS.Main.OpusBuild.General)]
+        public void Update3056()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"], PermissionEntity.kPermissionActor_WorkInformation, true);
+        }
+        [OpusDB(3100, OpusAppVer.Opus71, 3100, OPUS.Main.OpusBuild.Denmark)]
+        public void Update3100()
+        {
+            var supply = new Supply(MSSQLDM.LoginInfo.DBCulture)
+            {
+                LoginInfo = MSSQLDM.LoginInfo
+            };
+
+            supply.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.kAddNonExistingTreatmentRows);
+            supply.SpecialFunctionUpdatePlannedCompleted(eSpecialFunctionUpdateOption.kAddNonExistingTreatmentRows);
+
+            var pricelist_guids = new List<string> {
+                "D26ABFE6-C171-4C3C-9FE8-3CBA0AFD99B9",
+                "54B3BE49-A3C0-491F-A4C4-1F079051BE79"
+            };
+            var treatment_guid = "8A384B9C-577D-448C-A003-447F65A07B3A";
+            decimal fee = 2027;
+
+            supply.AdjustAfterUpdateOfFkPriceList(pricelist_guids, fee, treatment_guid);
+        }
+        [OpusDB(3101, OpusAppVer.Opus71, 3101, OPUS.Main.OpusBuild.Denmark)]
+        public void Update3101()
+        {
+            // kRemovable_EndWeek was already updated in Update3031. This applies it again for the
+            // same build.
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"], eSetting.kRemovable_EndWeek, true);
+        }
     }
 }

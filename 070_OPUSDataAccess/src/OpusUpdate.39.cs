@@ -792,6 +792,20 @@ namespace OPUS.DataAccess {
 
         #endregion OpusUpdate Functions
 
+        [OpusDB(2019, OpusAppVer.Opus70, 2019, OPUS.Main.OpusBuild.General)]
+        public void Update2019()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
+                                    StaticData.TreatmentCode.Erstatningssak_u_fritak, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
+                                    StaticData.TreatmentCode.Rußfilter, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
+                                    StaticData.TreatmentCode.Foskamon, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
+                                    StaticData.TreatmentCode.Uføretrygd_IUP, true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["TreatmentCode"],
+                                    StaticData.TreatmentCode.uUro_IUP, true);
+        }
     }
 
     #endregion OpusUpdate

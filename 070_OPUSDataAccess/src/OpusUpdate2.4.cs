@@ -439,5 +439,12 @@ namespace OPUS.DataAccess
             DM.CreateSP("UpdateSeFKPatient");
             DM.CreateSP("InsertSeFKPatient");
         }
+
+        [OpusDB(2520, OpusAppVer.Opus71, 2520)]
+        public void Update2520()
+        {
+            Supply supply = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
+            supply.SpecialFunctionUpdateZipcode();
+        }
     }
 }

@@ -11,7 +11,7 @@ namespace OPUS.DataAccess
 	/// Supply32 resource) and is copied into the OPUS database. Only the members the database
 	/// manager calls are here.
 	/// </summary>
-	public class Supply
+	public partial class Supply
 	{
 		private readonly string _culture;
 

@@ -815,6 +815,28 @@ namespace OPUS.Main
         // 055's frmBookingDuration ties its buttons to no entity (None) and frmTreatment its price buttons to the tariff,
         // the price entity.
         EntityUndefined = None,
-        Tariff = Price
+        Tariff = Price,
+        // Entities that 070's upgrade steps register in table PermissionEntity (DM.Updates_7.1, OpusUpdate71, .12.3, .13.3,
+        // .16.3, .23, .41); no seed row or SQL gives their numbers: the next free ones, well clear of the last (s8-core).
+        Resource = 1501,
+        SocialInsuranceCoverage = 1502,
+        ProjectLightList = 1503,
+        ProjectLightForm = 1504,
+        EconomyAgreementPrice = 1505,
+        PartnerChangeNoForm = 1506,
+        BookingMessageForm = 1507,
+        UserSettings_Personal_StudentJournal = 1508,
+        Administration_Settings_StudentJournal_ActivityType = 1509,
+        Administration_Settings_StudentJournal_Templates = 1510,
+        Administration_Settings_StudentJournal_Templates_HealthIllness = 1511,
+        Administration_Settings_StudentJournal_Templates_OdontologicalInterventions = 1512,
+        Administration_Settings_StudentJournal_Templates_Profession = 1513,
+        Administration_Settings_StudentJournal_Templates_TimeReport = 1514,
+        kPermissionActor_FollowUpProtocol = 1515,
+        kPermissionActor_ParentalResponsibilityType = 1516,
+        kPermissionActor_IsBookable = 1517,
+        kPermissionActor_WorkInformation = 1518,
+        POMenuSummary = 1519,
+        BookingObject = 1520
     }
 }

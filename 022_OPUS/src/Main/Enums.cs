@@ -39,7 +39,9 @@ namespace OPUS.Main
         StudentJournal,
         PatientInfo,
         PreblockModel,
-        EconomyAgreementPrice
+        EconomyAgreementPrice,
+        // DM.Updates_7.1 registers the PACS permissions' group (s8-core): new.
+        PacsPermissions
     }
 
     public enum ExternalServiceValidFor: short
@@ -131,7 +133,10 @@ namespace OPUS.Main
         Customized = 0x4000000,
         // 007's frmJrLinje (s8) checks the light edition before it asks for the treatment list; no value in the first
         // commit: a new bit, no country maps to it.
-        Light = 0x8000000
+        Light = 0x8000000,
+        // 070's Update2088/Update2099 tell installations of build 2070 by this edition flag; no value in the first
+        // commit: a new bit, no country maps to it (s8-core).
+        Build2070 = 0x10000000
     }
 
     /// <summary>
@@ -460,7 +465,9 @@ namespace OPUS.Main
         // (OpusUpdate.4.3, .6.3, .43, in that order); the first commit's seed (rows 1-9) gives them no value: theirs are new.
         eReadOnly = 10,
         WitnessOnly = 11,
-        AdministrativePermission = 12
+        AdministrativePermission = 12,
+        // DM.Updates_7.1 writes the economy type (s8-core): the next free value.
+        Economy = 13
     }
 
     public enum PermissionOwnerType
