@@ -15,7 +15,7 @@ namespace OPUS.DataAccess
         private DBModifier _objDBModifier = null;
         private MSSQLDM _objMSSQLDM = null;
         private IDM _objDM = null;
-        private MSSQLDM MSSQLDM { get; set; }
+        private MSSQLDM MSSQLDM { get { return _objMSSQLDM; } }
 
         private string _DBName = "";
 

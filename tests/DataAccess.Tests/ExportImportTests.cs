@@ -1,7 +1,12 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
+using System.Data.SqlClient;
+using System.IO;
 using System.Reflection;
+using OPUS.DataAccess;
+using OPUS.General;
+using OPUS.Main;
 using OPUS.DataAccess.ExportImport;
 using Xunit;
 
@@ -131,6 +136,32 @@ namespace DataAccess.Tests
             Assert.Equal(7, bookings.Rows[1]["OldPatientActorID"]);
             Assert.Equal(-1, bookings.Rows[0]["Actor_ID"]);
             Assert.Equal(501, bookings.Rows[1]["Actor_ID"]);
+        }
+
+        [Fact]
+        public void Patient_ExportedToAFile_ReadsBackIntoDSData_AndItsImportGoesToTheServer()
+        {
+            DSData export = FilledExport();
+            Call(new ExportFunctions(null), "SetActorCreationType", export);
+            string file = Path.GetTempFileName();
+            export.WriteXml(file, XmlWriteMode.WriteSchema);
+
+            DSData read = new DSData();
+            read.ReadXml(file, XmlReadMode.IgnoreSchema);
+            File.Delete(file);
+
+            DataRow patient = read.Tables["Patient"].Rows[0];
+            Assert.Equal(2, read.Tables["Patient"].Rows.Count);
+            Assert.Equal(7, patient["ActorID"]);
+            Assert.Equal((byte)2, patient["CreationType"]);
+            Assert.Equal((short)22150, read.Tables["Journal"].Rows[0]["Kode"]);
+            Assert.Equal(3, read.Tables["Journal"].Rows.Count);
+
+            LoginInfo login = new LoginInfo();
+            login.ConnectionString = "Data Source=127.0.0.1,1;Initial Catalog=Opus;User ID=opus;Password=a;Connect Timeout=1";
+            bool importError = false;
+            Assert.ThrowsAny<SqlException>(() => new DBManager("7.1", OpusBuild.Norway, login)
+                .ImportData(0, "", read, 101, 201, 1, true, true, true, true, false, null, ref importError));
         }
     }
 }

@@ -1,5 +1,8 @@
 using System.Collections.Generic;
 using System.Linq;
+using System.Data.SqlClient;
+using System.Reflection;
+using OPUS.General;
 using OPUS.DataAccess;
 using OPUS.Main;
 using Xunit;
@@ -72,6 +75,26 @@ namespace DataAccess.Tests
 
             Assert.Contains("Update1101", steps);
             Assert.DoesNotContain("Update1100", steps);
+        }
+
+        [Fact]
+        public void Step2878_RebuildsTheDanishPriceList_ItsFirstSqlGoesToTheServer()
+        {
+            // A step whose price list rebuild waited for Supply: run by its number, it sends its own
+            // DELETE first; the run ends at the connection (no server here).
+            LoginInfo login = new LoginInfo();
+            login.ConnectionString = "Data Source=127.0.0.1,1;Initial Catalog=Opus;User ID=opus;Password=a;Connect Timeout=1";
+            DataDBVersion version = new DataDBVersion();
+            version.CurrentBuild = OpusBuild.Denmark;
+            MSSQLDM dm = new MSSQLDM();
+            dm.LoginInfo = login;
+            OpusUpdate update = new OpusUpdate(version, dm);
+            MethodInfo step = typeof(OpusUpdate).GetMethod("Update" + 2878);
+
+            var ex = Assert.Throws<TargetInvocationException>(() => step.Invoke(update, null));
+
+            SqlException sql = Assert.IsAssignableFrom<SqlException>(ex.InnerException);
+            Assert.Equal("DELETE FROM Prices WHERE PriceList_GUID = '0A59C942-843D-4337-A40F-0F3872B49738';", sql.Data["OriginalSql"]);
         }
     }
 }
