@@ -46,4 +46,28 @@ Public Class KassaRulesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub The_day_book_loads_its_grid_and_buttons_then_creates_its_account_plan_at_the_server()
+        ' frmMain_Load as the day-book's start (Evlevan.Main) shows it, for a Norwegian business: the grid and buttons
+        ' are set up, then the account plan of the active business is created, where the run ends (no login).
+        gsKund = "NO"
+        Dim ex As Exception = Nothing
+        Dim handler As System.Threading.ThreadExceptionEventHandler = Sub(sender, e) ex = e.Exception
+        AddHandler System.Windows.Forms.Application.ThreadException, handler
+        Using frm As New frmMain
+            Try
+                frm.Show()
+            Catch shown As Exception
+                ex = shown
+            Finally
+                RemoveHandler System.Windows.Forms.Application.ThreadException, handler
+            End Try
+
+            Assert.Equal("You are not logged in.", ex.Message)
+            Assert.True(frm.dgvJournal.AutoGenerateColumns)
+            Assert.True(frm.dgvJournal.ReadOnly)
+            Assert.Equal(LoadResString(72), frm.ChkBtnBuy.Text)
+        End Using
+    End Sub
+
 End Class

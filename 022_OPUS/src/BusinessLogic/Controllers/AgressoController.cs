@@ -189,6 +189,12 @@ namespace OPUS.BusinessLogic.Controllers
             }
         }
 
+        // The interface's form without a reference date: the export of today, under the export's own number.
+        bool IEconomyExport.PerformExport(int ecoExportID, ExportEconomyAccounts accountInfo)
+        {
+            return PerformExport(ecoExportID, accountInfo);
+        }
+
         public int WriteEcoExportLine(bool isExternal = false)
         {
             return exportProvider.WriteEcoExportLine(isExternal);

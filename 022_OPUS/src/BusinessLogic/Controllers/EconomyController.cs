@@ -6,7 +6,7 @@ using OPUS.BusinessLogic.DA;
 
 namespace OPUS.BusinessLogic.Controllers
 {
-    public class EconomyController
+    public partial class EconomyController
     {
         private InvoiceExportController _invoiceExport;
 

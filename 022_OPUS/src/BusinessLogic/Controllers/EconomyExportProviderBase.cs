@@ -72,6 +72,11 @@ namespace OPUS.BusinessLogic.Controllers
             throw new NotImplementedException(this.ToString() + " does not implement PerformExport");
         }
 
+        public virtual bool PerformExport(int ecoExportID, Entities.ExportEconomyAccounts ecoAccountsInfo, DateTime? refDate, string exportNumber = null)
+        {
+            throw new NotImplementedException(this.ToString() + " does not implement PerformExport");
+        }
+
         public virtual int GetNextEcoExportNumber()
         {
             return dsEcoExport.GetNextEcoExportNumberByBusiness();

@@ -5,7 +5,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Namespace OPUS.Kassa
 ' Written from the callers and the form's controls: the members of frmMain that its pieces call (RefreshData,
-' LoadSum) and the handlers of the events its designer wires and no piece handles (../shared/EVENTS.md).
+' LoadSum, InitDataGridView) and the handlers of the events its designer wires and no piece handles (../shared/EVENTS.md).
 Partial Friend Class frmMain
     Inherits OPUS.UI.General.frmBase
 
@@ -91,6 +91,17 @@ Partial Friend Class frmMain
             bLaddaÖversikt = False
             LaddaÖversikt()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Sets up the journal grid before the first load (frmMain_Load): the loaders bind a DataTable to it and address
+    ''' its columns by name, and the overview is read only.
+    ''' </summary>
+    Private Sub InitDataGridView()
+        dgvJournal.AutoGenerateColumns = True
+        dgvJournal.ReadOnly = True
+        dgvJournal.AllowUserToAddRows = False
+        dgvJournal.AllowUserToDeleteRows = False
     End Sub
 
     ''' <summary>
