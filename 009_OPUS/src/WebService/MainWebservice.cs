@@ -3116,5 +3116,40 @@ namespace OPUS.WebService
         #endregion
 
         #endregion
+
+        public bool SpecialFunctionDelete(OPUS.Main.eSpecialFunctionCategory category, OPUS.Main.eSpecialFunctionDeleteOption deleteOption)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.SpecialFunctionDelete(category, deleteOption);
+        }
+
+        public bool SpecialFunctionUpdate(OPUS.Main.eSpecialFunctionCategory category, OPUS.Main.OpusBuild opusBuild)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.SpecialFunctionUpdate(category, opusBuild);
+        }
+
+        public bool SpecialFunctionUpdate(OPUS.Main.eSpecialFunctionCategory category, OPUS.Main.OpusBuild opusBuild, OPUS.Main.eSpecialFunctionUpdateOption updateOption)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.SpecialFunctionUpdate(category, opusBuild, updateOption);
+        }
+
+        public bool SpecialFunctionUpdate(OPUS.Main.eSpecialFunctionCategory category, DataSet ds, OPUS.Main.eSpecialFunctionUpdateOption updateOption)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.SpecialFunctionUpdate(category, ds, updateOption);
+        }
+
+        public bool SpecialFunctionUpdate(OPUS.Main.eSpecialFunctionCategory category, DataSet ds)
+        {
+            OPUS.Server.Facade.Main mainFacade = new OPUS.Server.Facade.Main();
+            mainFacade.LoginInfo = this.LoginInfo;
+            return mainFacade.SpecialFunctionUpdate(category, ds);
+        }
     }
 }
