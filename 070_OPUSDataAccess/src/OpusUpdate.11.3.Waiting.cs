@@ -1,4 +1,4 @@
-// steps of OpusUpdate.11.3 that wait for what stands nowhere: BinReaderClassic, OpusBinFileType, Supply.SpecialFunctionUpdateNoBehForm, Supply.SpecialFunctionUpdateSocialInsurance, Supply.SpecialFunctionUpdateZipcode, eSpecialFunctionUpdateOption.Search (special functions whose callers do not tell what they copy; enum numbers that go into the database and are not invented)
+// steps of OpusUpdate.11.3 that read the classic licence file (BinReaderClassic, left out)
 using System.Data;
 using System;
 using Microsoft.Win32;
@@ -9,13 +9,6 @@ namespace OPUS.DataAccess
 {
     internal partial class OpusUpdate
     {
-        [OpusDB(1787, OpusAppVer.Opus62, 1787, OPUS.Main.OpusBuild.General)]
-        public void Update1787()
-        {
-            Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
-            r.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.Search);
-        }
-
         [OpusDB(1785, OpusAppVer.Opus70, 1785, OPUS.Main.OpusBuild.General)]
         public void Update1785()
         {
@@ -96,27 +89,6 @@ namespace OPUS.DataAccess
                 }
             }
 
-        }
-
-        [OpusDB(1736, OpusAppVer.Opus62, 1736, OPUS.Main.OpusBuild.General)]
-        public void Update1736()
-        {
-            Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
-            r.SpecialFunctionUpdateNoBehForm();
-        }
-
-        [OpusDB(1735, OpusAppVer.Opus62, 1735, OPUS.Main.OpusBuild.General)]
-        public void Update1735()
-        {
-            Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
-            r.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.Search);            
-        }
-
-        [OpusDB(1734, OpusAppVer.Opus62, 1734, OPUS.Main.OpusBuild.General)]
-        public void Update1734()
-        {
-            Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
-            r.SpecialFunctionUpdateZipcode();
         }
     }
 }

@@ -621,5 +621,33 @@ namespace OPUS.DataAccess
         {
             DM.CreateSP("UpdatePatient");
         }
+
+        [OpusDB(1787, OpusAppVer.Opus62, 1787, OPUS.Main.OpusBuild.General)]
+        public void Update1787()
+        {
+            Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
+            r.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.Search);
+        }
+
+        [OpusDB(1736, OpusAppVer.Opus62, 1736, OPUS.Main.OpusBuild.General)]
+        public void Update1736()
+        {
+            Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
+            r.SpecialFunctionUpdateNoBehForm();
+        }
+
+        [OpusDB(1735, OpusAppVer.Opus62, 1735, OPUS.Main.OpusBuild.General)]
+        public void Update1735()
+        {
+            Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
+            r.SpecialFunctionUpdateSocialInsurance(eSpecialFunctionUpdateOption.Search);            
+        }
+
+        [OpusDB(1734, OpusAppVer.Opus62, 1734, OPUS.Main.OpusBuild.General)]
+        public void Update1734()
+        {
+            Supply r = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
+            r.SpecialFunctionUpdateZipcode();
+        }
     }
 }

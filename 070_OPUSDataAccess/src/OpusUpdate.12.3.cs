@@ -4,6 +4,7 @@ using System.Text;
 using System.Data;
 
 using OPUS.BusinessLogic;
+using OPUS.Main;
 
 
 namespace OPUS.DataAccess
@@ -499,5 +500,77 @@ namespace OPUS.DataAccess
         {
         }
 
+        /// <summary>
+        /// This step also carries a build requirement in its attribute, unlike its neighbours.
+        /// </summary>
+        [OpusDB(1801, OpusAppVer.Opus70, 1801, OPUS.Main.OpusBuild.General)]
+        public void Update1801()
+        {
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
+                Convert.ToInt32(SettingID.ExternalBBSServer), true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
+                Convert.ToInt32(SettingID.ExternalBBSPort), true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
+                Convert.ToInt32(SettingID.ExternalBBSPath), true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
+                Convert.ToInt32(SettingID.RemittanceProcessedFolder), true);
+        }
+
+        [OpusDB(1800, OpusAppVer.Opus70, 1800)]
+        public void Update1800()
+        {
+            // Four e-health payment item codes are added to the predefined ItemCode data.
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"],
+                Convert.ToInt32(ItemCodeID.EHealthPaymentCodeStringField), true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"],
+                Convert.ToInt32(ItemCodeID.EHealthPaymentCodeIntField), true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"],
+                Convert.ToInt32(ItemCodeID.EHealthDogPaymentInfoStringField), true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["ItemCode"],
+                Convert.ToInt32(ItemCodeID.EHealthDogPaymentInfoIntField), true);
+        }
+
+        [OpusDB(1799, OpusAppVer.Opus70, 1799)]
+        public void Update1799()
+        {
+            // Both message settings are upserted into the predefined Setting table; the true
+            // argument is passed to each call the same way.
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
+                Convert.ToInt32(SettingID.MessageSender), true);
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["Setting"],
+                Convert.ToInt32(SettingID.MessageReceiver), true);
+        }
+
+        [OpusDB(1793, OpusAppVer.Opus70, 1793)]
+        public void Update1793()
+        {
+            int iReturnValue = 0;
+            string sMsg = "";
+
+            // The column is added before the views are refreshed, so that views selecting from
+            // MainActor pick it up. Refreshing first would leave their column metadata stale.
+            if (!DM.ObjectExist(ObjectType.Column, "MainActor", "EmailExtranet"))
+                DM.CreateField("MainActor", "EmailExtranet");
+            //Customer
+            MSSQLDM.ExecuteSQLScalar("sp_refreshview Customer ", ref iReturnValue, ref sMsg);
+            //Employee
+            MSSQLDM.ExecuteSQLScalar("sp_refreshview Employee ", ref iReturnValue, ref sMsg);
+            //Patient
+            MSSQLDM.ExecuteSQLScalar("sp_refreshview Patient ", ref iReturnValue, ref sMsg);
+
+            // Uses the database culture from the login, not the UI culture, when refreshing the
+            // social insurance offices.
+            Supply SupplyOut = new Supply(MSSQLDM.LoginInfo.DBCulture) { LoginInfo = MSSQLDM.LoginInfo };
+            SupplyOut.SpecialFunctionUpdateSocialInsuranceOffices();
+        }
+
+        [OpusDB(1792, OpusAppVer.Opus62, 1792)]
+        public void Update1792()
+        {
+            // Registers the BookingObject entity in the predefined PermissionEntity data using the
+            // enum's hash code as the key.
+            DM.UpdatePreDefValue(DM.DB.PreDefinedDataTables["PermissionEntity"],
+                OPUS.Main.Entity.BookingObject.GetHashCode(), true);
+        }
     }
 }
