@@ -129,6 +129,11 @@ Partial Friend Class frmMain
   End Sub
   
   Public Sub mnuExport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExport.Click
+    ' The export print dialog, up to the overview's to-date (the dialog reads it from sDatumFom on load).
+    Dim frm As New frmBestUtskriftExport
+    frm.sDatumFom = SSDateComboTom.Value
+    frm.ShowDialog()
+    frm = Nothing
   End Sub
 	
   ''' <summary>
