@@ -211,40 +211,5 @@ namespace OPUS.DataAccess
             this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon10]', 'OldTermHon10', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
             this.MSSQLDM.ExecuteSQL("EXEC sp_rename 'kjoBehAvtale.[TermHon11]', 'OldTermHon11', 'COLUMN'", ref num, ref lsRetErrorMess, 0);
         }
-
-        /// <summary>
-        /// Convert classic bin file to Rome compliant XML-license.
-        /// </summary>
-        public string ConvertClassicBinToRomeLicense(string oldBinFilePathName)
-        {            
-            // Reads the binary licence through MSSQLDM and returns it as the licence dataset
-            // serialized with GetXml.
-            BinReaderClassic binReaderClassic = new BinReaderClassic();
-            OPUS.Data.Main.LicenseDS ds = binReaderClassic.GetLicenseFromClassicBinFile(oldBinFilePathName, this.MSSQLDM);
-            // Settings 25 and 31 are only looked up and converted with ToInt32; the results are
-            // discarded, so the returned XML is the same whether or not these rows exist.
-            System.Data.DataRow[] regSettingIRows = ds.RegSettingInt.Select("Setting_ID = 25");
-            if (regSettingIRows.Length > 0)
-            {
-                System.Data.DataRow regSettingIRow = regSettingIRows[0];
-                // A DBNull value is skipped, so ToInt32 is only called on a non-null value and can
-                // only throw on a value that is not a number.
-                if (regSettingIRow["SettingValue"] != System.DBNull.Value)
-                {
-                    System.Convert.ToInt32(regSettingIRow["SettingValue"]);
-                }
-            }
-            regSettingIRows = ds.RegSettingInt.Select("Setting_ID = 31");
-            if (regSettingIRows.Length > 0)
-            {
-                System.Data.DataRow regSettingIRow = regSettingIRows[0];
-                if (regSettingIRow["SettingValue"] != System.DBNull.Value)
-                {
-                    System.Convert.ToInt32(regSettingIRow["SettingValue"]);
-                }
-            }            
-
-            return ds.GetXml();
-        }
     }
 }

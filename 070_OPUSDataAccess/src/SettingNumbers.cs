@@ -211,4 +211,24 @@ namespace OPUS.Main
 	{
 		RecordTextView
 	}
+
+	// The classic patient groups that OpusConvert.Convert6006PasientToMainActor writes into MainActor.ActorType: 022's
+	// ActorType where it names the same kind of actor (the SQL reads patients as ActorType 1); the next free numbers
+	// after ActorType's last (60) for the groups it has no name for.
+	internal enum MainActorType
+	{
+		Private = OPUS.Data.Main.ActorType.Patient,
+		CustomerCompany = OPUS.Data.Main.ActorType.CompanyCustomer,
+		Employee = OPUS.Data.Main.ActorType.Employee,
+		InsuranceProvider = OPUS.Data.Main.ActorType.InsuranceCompany,
+		SupplierWorkshop = OPUS.Data.Main.ActorType.Supplier,
+		DentalTechnician = OPUS.Data.Main.ActorType.TechnicianCustomer,
+		Dentist = OPUS.Data.Main.ActorType.DentistCustomer,
+		Customer = OPUS.Data.Main.ActorType.Customer,
+		InternalWorker = 61,
+		PriceClass1 = 62,
+		Username = 63,
+		OtherResources = 64,
+		Reception = 65
+	}
 }

@@ -136,7 +136,12 @@ namespace OPUS.Main
         Light = 0x8000000,
         // 070's Update2088/Update2099 tell installations of build 2070 by this edition flag; no value in the first
         // commit: a new bit, no country maps to it (s8-core).
-        Build2070 = 0x10000000
+        Build2070 = 0x10000000,
+        // 070's OpusConvert.2 names the editions it converts by these short names: the internal build and the countries.
+        Int = Internal,
+        Fi = Finland,
+        Nor = Norway,
+        Se = Sweden
     }
 
     /// <summary>
@@ -250,6 +255,8 @@ namespace OPUS.Main
     public enum MajorApplicationType
     {
         None = 0,
+        // 070's OpusConvert.4 starts with the type not yet read from the licence under this name (s8-core).
+        Unset = None,
         Private = 1,
         PublicSector = 2,
         ServiceForMore = 3,

@@ -28,6 +28,9 @@ namespace OPUS.Main
         OwnerSetting = Business,
         // 055's recall settings window saves that same owner's setting under this name.
         Valueless = OwnerSetting,
+        // 070's OpusConvert.4 saves setting 157 ("Last DentalRecord ID exported to external eco") of each company under
+        // this name; 070 seeds that setting with setting type 13, the business.
+        Text = Business,
         Enterprise = 14,
         EmployeeBusiness = 15,
         GroupLocation = 20,

@@ -1,4 +1,4 @@
-// Written from its callers (Facade.UpdatePermissionUser, Facade.UpdateActiveUsersPasswordExpiry): writes the changed rows of the
+// Written from its callers (Facade.UpdatePermissionUser, Facade.UpdateActiveUsersPasswordExpiry, 070's Convert6044_LoginsToUsers): writes the changed rows of the
 // "ExternalUser" table of a user data set (table ExternalUser) and removes deleted ones.
 using System.Data;
 using System.Data.SqlClient;
@@ -30,6 +30,24 @@ namespace OPUS.DataAccess.Main
                 SaveData(updatedDataSet, UpdateRowSource.FirstReturnedRecord, UpdateRowSource.None, UpdateRowSource.None);
             }
             return updatedDataSet;
+        }
+
+        /// <summary>
+        /// Adds the login part of a user (070's conversion of the classic logins) and returns its ID.
+        /// </summary>
+        public virtual int InsertExternalUser(string username, string displayName, string password)
+        {
+            using (SqlConnection conn = new SqlConnection(LoginInfo.ConnectionString))
+            using (SqlCommand command = new SqlCommand(
+                "INSERT INTO ExternalUser (Username, DisplayName, Password) VALUES (@Username, @DisplayName, @Password); " +
+                "SELECT CAST(SCOPE_IDENTITY() AS int)", conn))
+            {
+                command.Parameters.AddWithValue("@Username", username);
+                command.Parameters.AddWithValue("@DisplayName", displayName);
+                command.Parameters.AddWithValue("@Password", password);
+                conn.Open();
+                return (int)command.ExecuteScalar();
+            }
         }
 
         public virtual DataSet DeleteExternalUserToSource(DataSet updatedDataSet)
