@@ -57,6 +57,8 @@ namespace OPUS.UI.General
 		TextWithoutNumber = General, FTcur = General,
 		// The names 007's frmAutoRead and frmSpectra designers pass; likewise General.
 		UndefinedNegativ = General, NVarChar = General,
+		// frmDKdanmark's designer passes Str: a string field (the String rule).
+		Str = String,
 		// The names 007's setup and survey forms pass (frmTimepriser, CfgSkolekrets, frm_rptTekster, frmdeftrygd,
 		// frmPasientStat, frmUtskriftFakturor, frmOmsetn2, frmOpJour); likewise General.
 		NotSet = General, STRING_TYPE = General, Check = General, All = General, ftCharacter = General, NamedList = General,
@@ -298,7 +300,11 @@ namespace OPUS.UI.General
 		Original = Standard, Privat = Standard, SamleregningAuto = Standard, ptPDFexport = Standard, WHTextFile = Standard,
 		pyDirectly = Standard, Main = Standard, Samleregning = Standard, FileAndAutomation = Standard, PrintReport = Standard,
 		eRepGeneral_Side_start = Standard, PrintWithPrinterSetupLetter = Standard, RapportPrint = Standard, Download = Standard,
-		ExportAndPrint = Standard
+		ExportAndPrint = Standard,
+		// 007's BetAvt prints the payment plan's grid (rptTrueDBGrid) with it: a plain report, the Standard profile.
+		opBetalingsplan = Standard,
+		// 007's outstanding invoices (Utestående) print their grid with it: a plain report, the Standard profile.
+		Printout = Standard
 	}
 
 	/// <summary>

@@ -820,9 +820,34 @@ namespace OPUS.Main
         SeTVR2008Settings = Journal_Price,
         SeTVR2008SelectFee = Journal_PriceList,
         // 007's frm_FlyttHenvisning (s8) shows the patient's conversation, procedure and examination rows (status PSD, PSP,
-        // PSU) only with read access to these; no seed or upgrade step registers them: new (numbers well clear of the last).
-        PasientSamtale = 1511,
-        PasientProsedyre = 1512,
-        PasientUndersokelse = 1513
+        // PSU) only with read access to these; no seed or upgrade step registers them: new (the next free numbers after s8-core's).
+        PasientSamtale = 1521,
+        PasientProsedyre = 1522,
+        PasientUndersokelse = 1523,
+        // 007's frmDigitalNorrador (s8-economy) ties its copy buttons to the cash-register companion's settings (Kassakompis);
+        // no seed or upgrade step registers it: new (a number well clear of the last one).
+        Kassakompis = 1491,
+        // Entities that 070's upgrade steps register in table PermissionEntity (DM.Updates_7.1, OpusUpdate71, .12.3, .13.3,
+        // .16.3, .23, .41); no seed row or SQL gives their numbers: the next free ones, well clear of the last (s8-core).
+        Resource = 1501,
+        SocialInsuranceCoverage = 1502,
+        ProjectLightList = 1503,
+        ProjectLightForm = 1504,
+        EconomyAgreementPrice = 1505,
+        PartnerChangeNoForm = 1506,
+        BookingMessageForm = 1507,
+        UserSettings_Personal_StudentJournal = 1508,
+        Administration_Settings_StudentJournal_ActivityType = 1509,
+        Administration_Settings_StudentJournal_Templates = 1510,
+        Administration_Settings_StudentJournal_Templates_HealthIllness = 1511,
+        Administration_Settings_StudentJournal_Templates_OdontologicalInterventions = 1512,
+        Administration_Settings_StudentJournal_Templates_Profession = 1513,
+        Administration_Settings_StudentJournal_Templates_TimeReport = 1514,
+        kPermissionActor_FollowUpProtocol = 1515,
+        kPermissionActor_ParentalResponsibilityType = 1516,
+        kPermissionActor_IsBookable = 1517,
+        kPermissionActor_WorkInformation = 1518,
+        POMenuSummary = 1519,
+        BookingObject = 1520
     }
 }

@@ -39,7 +39,9 @@ namespace OPUS.Main
         StudentJournal,
         PatientInfo,
         PreblockModel,
-        EconomyAgreementPrice
+        EconomyAgreementPrice,
+        // DM.Updates_7.1 registers the PACS permissions' group (s8-core): new.
+        PacsPermissions
     }
 
     public enum ExternalServiceValidFor: short
@@ -131,7 +133,15 @@ namespace OPUS.Main
         Customized = 0x4000000,
         // 007's frmJrLinje (s8) checks the light edition before it asks for the treatment list; no value in the first
         // commit: a new bit, no country maps to it.
-        Light = 0x8000000
+        Light = 0x8000000,
+        // 070's Update2088/Update2099 tell installations of build 2070 by this edition flag; no value in the first
+        // commit: a new bit, no country maps to it (s8-core).
+        Build2070 = 0x10000000,
+        // 070's OpusConvert.2 names the editions it converts by these short names: the internal build and the countries.
+        Int = Internal,
+        Fi = Finland,
+        Nor = Norway,
+        Se = Sweden
     }
 
     /// <summary>
@@ -245,6 +255,8 @@ namespace OPUS.Main
     public enum MajorApplicationType
     {
         None = 0,
+        // 070's OpusConvert.4 starts with the type not yet read from the licence under this name (s8-core).
+        Unset = None,
         Private = 1,
         PublicSector = 2,
         ServiceForMore = 3,
@@ -287,6 +299,14 @@ namespace OPUS.Main
 
     [Serializable]
     [Flags]
+    // The automatic economy exports 007's frmOmsetn runs (RunAutomaticEcoReport: the SIE export, Sweden's, and the
+    // Bellaren export); written from that caller, numbered in order of first use (s8-economy).
+    public enum AutoEcoExport
+    {
+        SieExport = 0,
+        Bellaren = 1
+    }
+
     public enum MinorApplicationType
     {
         None = 0,
@@ -374,7 +394,10 @@ namespace OPUS.Main
         Project = DentalCare,
         // 055's frmAppointments reads the clinic's own card texts in the Danish installation of this type; its sibling
         // frmBooking reads them for the Danish Opus installation: the Opus type.
-        Digitalrøntgen = Opus
+        Digitalrøntgen = Opus,
+        // 007's BetAvt (s8-economy) prints the payment plan's part invoices with the credit-information prints
+        // (PrintSDelFakturaKI) in this minor type, the rule the payment list keeps for Kredittinformasjon: the same type.
+        OpusKrone = Kredittinformasjon
     }
 
     [Serializable]
@@ -463,7 +486,9 @@ namespace OPUS.Main
         // (OpusUpdate.4.3, .6.3, .43, in that order); the first commit's seed (rows 1-9) gives them no value: theirs are new.
         eReadOnly = 10,
         WitnessOnly = 11,
-        AdministrativePermission = 12
+        AdministrativePermission = 12,
+        // DM.Updates_7.1 writes the economy type (s8-core): the next free value.
+        Economy = 13
     }
 
     public enum PermissionOwnerType
@@ -580,6 +605,8 @@ namespace OPUS.Main
         EconomyTypeBrilato = WRITE,
         // 007's UpgradeSupport asks for the write right under its Norwegian name.
         SKRIVE = WRITE,
+        // 007's frmDigitalNorrador (s8-economy) asks the cash-register companion's settings right: changing settings, Modify.
+        KassakompisSettings = Modify,
         // Read by 006's DeviationStatisticsViewModel (exporting deviations): every bit of the short is taken, so the
         // right to run the export is the execute-type right, Yes (as Execute).
         Export = Yes,
