@@ -495,4 +495,23 @@ feil:
 		rsData.Close()
 		rsData = Nothing
 	End Sub
+
+	Private Sub cmdPrintTexts_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrintTexts.Click
+		Dim f As New frmChoosePrintingText
+		f.ShowDialog()
+		' The dialog hands its choice back through kjoStr and kjoStr2; both are cleared afterwards
+		' so a later call does not reuse them.
+		If Len(kjoStr)> 0 Then
+			strHead = kjoStr
+		Else 
+			strHead = ""
+		End If
+		If Len(kjoStr2)> 0 Then
+			strBottom = kjoStr2
+		Else 
+			strBottom = ""
+		End If
+		kjoStr = ""
+		kjoStr2 = ""
+	End Sub
 End Class

@@ -377,4 +377,104 @@ err_Renamed:
 ErrHandler:
         UI.General.UserMessage.ShowError(CStr(Err.Number) & " " & Err.Description & " frm_KjOrtBehAvtale: cmdPrint_Click")
     End Sub
+
+    Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
+
+        On Error GoTo err_Renamed
+        ' Leaves when Stopp returns True (-1), since Not -1 is 0.
+        If (Not Stopp()) = 0 Then
+            Exit Sub
+        End If
+
+        Dim NyDato As Date
+
+        'skrives journal?
+        Dim Journal As Boolean
+
+        NyDato = Now
+
+        If ID > 0 Then
+            If DataKonv.IkkeNullTall(rs.Fields("Type").Value) = 1 Then
+                Journal = True
+
+                rs.Fields("PID").Value = GLBPID
+                rs.Fields("BID").Value = pubWID
+                rs.Fields("RID").Value = pubCID
+                rs.Fields("Dato").Value = NyDato
+                rs.Fields("Type").Value = 0
+
+                LagreData()
+
+                rs.Update()
+            End If
+        Else
+            Journal = True
+
+            rs.AddNew()
+
+            rs.Fields("PID").Value = GLBPID
+            rs.Fields("BID").Value = pubWID
+            rs.Fields("RID").Value = pubCID
+            rs.Fields("Dato").Value = NyDato
+            rs.Fields("Type").Value = 0
+
+            LagreData()
+
+            rs.Update()
+        End If
+
+        ID = rs.Fields("ID").Value
+
+        SaveTermins()
+
+        ' Instalment invoices are made only when the record was actually saved here, that is, for
+        ' a new agreement or one whose Type was 1.
+        If Journal Then
+            Dim FakturaTekst As String
+
+            FakturaTekst = LoadResString(6002) & "/"
+
+            Dim BehFak As Integer
+            Dim SumFak As Integer
+
+            BehFak = FakturaReg(FakturaTekst, 3)
+            SumFak = BehFak
+            ' FakturaReg's result is treated as a count of invoices made. Nothing is printed or
+            ' updated when it is 0.
+            If SumFak > 0 Then
+                PasnrL.Text = objPas.Code1
+                PasnavnL.Text = objPas.PasENavn & " " & objPas.PasFNavn
+
+                PrintOgOppdater(SumFak)
+            End If
+
+            'journal
+            SkrivJournal(ID, False)
+            Journal = False
+        End If
+
+
+        PrintBehAvtale(ID, False, BStr(Diagnose.Text), BStr(BehPlan.Text), False, False)
+
+        ID = 0
+
+        ' The invoice options are stored only after a save without errors. An error jumps past
+        ' this block, so the options are not remembered.
+        Dim optGroup As OPUS.General.GroupSetting
+        Dim Setting As OPUS.Global.OpusSetting
+        Setting = New OPUS.Global.OpusSetting(False)
+        optGroup = Setting.GetSettingGroup(CInt(ComputerSettingGroup.KjoreTimeBehandler))
+        optGroup.SettingObject(ComputerSettings.KjoreTimeBeh_BetalPlan).Value = chkBetplan.Checked
+        optGroup.SettingObject(ComputerSettings.KjoreTimeBeh_AvtaleFaktura).Value = chkFaktura.Checked
+        optGroup.SettingObject(ComputerSettings.KjoreTimeBeh_AvtaleTermin1Faktura).Value = chkTermin1.Checked
+
+        Setting.SaveSettingGroup(optGroup)
+
+        Me.Close()
+
+        Exit Sub
+err_Renamed:
+        UI.General.UserMessage.ShowError(CStr(Err.Number) & " " & Err.Description & " frm_KjOrtBehAvtale: cmdOK_Click")
+
+    End Sub
 End Class

@@ -689,6 +689,8 @@ namespace OPUS.Main
         UT001_SREN = 1403,
         // 007's Resept2 designer ties its buttons to NotSet: no entity (None).
         NotSet = None,
+        // 007's frmChoosePrintingText designer ties its OK button to noneAktuellt: no entity (None), as NotSet.
+        noneAktuellt = None,
         // The invoice and payment entities that 007's payment screen (InngGiro2) asks the permissions for; the first
         // commit gives them no value: theirs are new.
         ExportInvoice = 1404,

@@ -325,6 +325,9 @@ namespace OPUS.Main
         Business = 1024,
         // 007's modFaktura.FinnTekst (company texts in the Icelandic invoicing program): new bit.
         Faktura = 2048,
+        // 007's frmChoosePrintingText takes the company's own report texts in this minor type with language 0, the rule
+        // rptTilbud keeps for TannlegeOPUS (no bit is left): the same type.
+        OPUSTannhelsekontor = TannlegeOPUS,
         // Minor types that 049's Application.Utg2 asks for; no value in the first commit: new bits.
         ConnectOpus = 128,
         Practica = 32,
@@ -544,6 +547,8 @@ namespace OPUS.Main
         // Written from 067 (PermissionProvider, WizardForm, ButtonPanel, frmPrintSettings): None is no permission set
         // (NotSet); Permission_to_access and Admin are rights of their own, unused bits, new.
         None = NotSet,
+        // 007's frmChoosePrintingText designer: its OK button asks no right (NotSet).
+        availableAktuellt = NotSet,
         Permission_to_access = 4096,
         Admin = 8192,
         // 008's RecordGraphicsPanel asks Execute of an execute-type entity: the Yes right under another name (070's
