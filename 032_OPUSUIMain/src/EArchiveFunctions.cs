@@ -211,7 +211,7 @@ namespace OPUS.UI.Main
                             if (IsTechnicianCode(_internalCode) ||
                                 IsLaboratoryCode(_internalCode))
                             {
-                                success = AddAdditionalInformationForToothAsDentalContent(ref specificOid, TitleCodes.DentalContent);
+                                success = AddAdditionalInformationForToothAsDentalContent(ref specificOid, TitleCodes.Status);
                             }
                             else if (IsKelaCode(_internalCode))
                             {
@@ -219,7 +219,7 @@ namespace OPUS.UI.Main
                             }
                             else
                             {
-                                success = AddInformationTextAsDentalContent(ref specificOid, TitleCodes.DentalContent, GetUserDefinedCodeText());
+                                success = AddInformationTextAsDentalContent(ref specificOid, TitleCodes.Status, GetUserDefinedCodeText());
                             }
                         }
                         else
@@ -318,11 +318,11 @@ namespace OPUS.UI.Main
             // Fillings on root surface
             if (IsFillingCode(_internalCode) && IsRootSurface(_surface))
             {
-                return AddInformationTextAsDentalContent(ref specificOid, TitleCodes.DentalContent, GetRootSurfaceFillingText());
+                return AddInformationTextAsDentalContent(ref specificOid, TitleCodes.Status, GetRootSurfaceFillingText());
             }
             else if (IsExpiredCode(_internalCode)) // Handle expired codes as user defined codes 
             {
-                return AddInformationTextAsDentalContent(ref specificOid, TitleCodes.DentalContent, GetExpiredCodeText());
+                return AddInformationTextAsDentalContent(ref specificOid, TitleCodes.Status, GetExpiredCodeText());
             }
 
             SCTreatment2B treatment = null;
@@ -422,8 +422,8 @@ namespace OPUS.UI.Main
                 diagnosis = GetDiagnosis();
             }
 
-            EntrySectionTitle sectionTitle = new EntrySectionTitle(TitleCodes.Diagnoses);
-            HealthcareProcessPhase phase = HealthcareProcessPhase.ProblemDescription;
+            EntrySectionTitle sectionTitle = new EntrySectionTitle(TitleCodes.Diagnosis);
+            HealthcareProcessPhase phase = HealthcareProcessPhase.Preparation;
             StructuredContentContainer sccontainer = null;
             bool success = _eraController.AddDentalContentToEArchive(_statusId, diagnosis, phase, sectionTitle, ref specificOid, ref sccontainer);
             if (!success)
@@ -478,13 +478,13 @@ namespace OPUS.UI.Main
                 case 12403:
                 case 12500:
                 case 12600:
-                    return AddAdditionalInformationForToothAsDentalContent(ref specificOid, TitleCodes.Diagnoses);
+                    return AddAdditionalInformationForToothAsDentalContent(ref specificOid, TitleCodes.Diagnosis);
                 case 12400:
                     // _codeX must have a value for code 12400, otherwise .Value throws. Only the
                     // value 4 is sent; other values count as handled without being sent.
                     if (_codeX.Value == 4)
                     {
-                        return AddAdditionalInformationForToothAsDentalContent(ref specificOid, TitleCodes.Diagnoses);
+                        return AddAdditionalInformationForToothAsDentalContent(ref specificOid, TitleCodes.Diagnosis);
                     }
                     return true;
                 default:
@@ -527,11 +527,11 @@ namespace OPUS.UI.Main
                 case 12403:
                 case 12500:
                 case 12600:
-                    return ModifyAdditionalInformationForToothAsDentalContent(specificOid, TitleCodes.Diagnoses);
+                    return ModifyAdditionalInformationForToothAsDentalContent(specificOid, TitleCodes.Diagnosis);
                 case 12400:
                     if (_codeX.Value == 4)
                     {
-                        return ModifyAdditionalInformationForToothAsDentalContent(specificOid, TitleCodes.Diagnoses);
+                        return ModifyAdditionalInformationForToothAsDentalContent(specificOid, TitleCodes.Diagnosis);
                     }
                     return true;
                 default:
@@ -597,7 +597,7 @@ namespace OPUS.UI.Main
             if (string.IsNullOrWhiteSpace(dentalStatus.ToothPartOrMissingPart) ||
                 (dentalStatus.ToothPartOrMissingPart != ToothPart.Prosthesis.ToString().ToLower()))
             {
-                dentalStatus.ToothPartOrMissingPart = ToothPart.WholeTooth.ToString().ToLower();
+                dentalStatus.ToothPartOrMissingPart = ToothPart.Tooth.ToString().ToLower();
             }
 
             List<SCToothFace> toothFaces = GetToothFacesFromToothSurfaces(GetToothSurfaces());
@@ -605,7 +605,7 @@ namespace OPUS.UI.Main
             string code = GetDefectCode(this._kode);
             SCToothObservationAndFinding finding = new SCToothObservationAndFinding()
             {
-                Observation = new SCNamedCode(CodedSystemType.RX42, code) { Name = name },
+                Observation = new SCNamedCode(CodedSystemType.tooth_observation_and_finding, code) { Name = name },
                 ToothFaces = toothFaces
             };
 
@@ -676,7 +676,7 @@ namespace OPUS.UI.Main
             if (string.IsNullOrWhiteSpace(dentalStatus.ToothPartOrMissingPart) ||
                 (dentalStatus.ToothPartOrMissingPart != ToothPart.Prosthesis.ToString().ToLower()))
             {
-                dentalStatus.ToothPartOrMissingPart = ToothPart.WholeTooth.ToString().ToLower();
+                dentalStatus.ToothPartOrMissingPart = ToothPart.Tooth.ToString().ToLower();
             }
 
             if (dentalStatus.ToothFaceFindings == null)
@@ -705,11 +705,11 @@ namespace OPUS.UI.Main
             diagnosisInfo.SimpleText = text;
 
             StructuredContentContainer diagnosis = new StructuredContentContainer();
-            diagnosis.Type = StructuredContentType.TextContent.ToString().ToLower();
+            diagnosis.Type = StructuredContentType.Text.ToString().ToLower();
             diagnosis.Text = diagnosisInfo;
 
             EntrySectionTitle sectionTitle = new EntrySectionTitle(titleCode);
-            HealthcareProcessPhase phase = HealthcareProcessPhase.ProblemDescription;
+            HealthcareProcessPhase phase = HealthcareProcessPhase.Preparation;
             StructuredContentContainer sccontainer = null;
             bool success = _eraController.AddDentalContentToEArchive(_statusId, diagnosis, phase, sectionTitle, ref specificOid, ref sccontainer);
             if (!success)
@@ -834,13 +834,13 @@ namespace OPUS.UI.Main
             if (string.IsNullOrWhiteSpace(dentalStatus.ToothPartOrMissingPart) ||
                 (dentalStatus.ToothPartOrMissingPart != ToothPart.Prosthesis.ToString().ToLower()))
             {
-                dentalStatus.ToothPartOrMissingPart = ToothPart.WholeTooth.ToString().ToLower();
+                dentalStatus.ToothPartOrMissingPart = ToothPart.Tooth.ToString().ToLower();
             }
 
             List<SCToothFace> toothFaces = GetToothFacesFromToothSurfaces(GetToothSurfaces());
             SCToothObservationAndFinding finding = new SCToothObservationAndFinding()
             {
-                Observation = new SCNamedCode(CodedSystemType.RX42, "11") { Name = "Fracto" },
+                Observation = new SCNamedCode(CodedSystemType.tooth_observation_and_finding, "11") { Name = "Fracto" },
                 ToothFaces = toothFaces
             };
 
@@ -863,7 +863,7 @@ namespace OPUS.UI.Main
             if ((_surface & 0x3FF) != _surface) // 0x3FF = 1023
             {
                 // root surface
-                return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.DentalContent, GetRootSurfaceCariesText());
+                return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.Status, GetRootSurfaceCariesText());
             }
 
             bool save = (_originalToothNo != _toothNo);
@@ -927,14 +927,14 @@ namespace OPUS.UI.Main
             if ((_surface & 0x3FF) != _surface) // 0x3FF = 1023
             {
                 // root surface
-                return AddInformationTextAsDentalContent(ref specificOid, TitleCodes.DentalContent, GetRootSurfaceCariesText());
+                return AddInformationTextAsDentalContent(ref specificOid, TitleCodes.Status, GetRootSurfaceCariesText());
             }
 
             SCDentalStatus2 dentalStatus = GetDentalStatus(_editResponse, _toothNo);
             if (string.IsNullOrWhiteSpace(dentalStatus.ToothPartOrMissingPart) ||
                 (dentalStatus.ToothPartOrMissingPart != ToothPart.Prosthesis.ToString().ToLower()))
             {
-                dentalStatus.ToothPartOrMissingPart = ToothPart.WholeTooth.ToString().ToLower();
+                dentalStatus.ToothPartOrMissingPart = ToothPart.Tooth.ToString().ToLower();
             }
 
             if (dentalStatus.ToothFaceFindings == null)
@@ -977,7 +977,7 @@ namespace OPUS.UI.Main
                         finding.SecondaryCaries = "0";
                         break;
                     case CariesCodeX.CariesToPulp:
-                        finding.CariesProgression = ToothTissue.Pulp.ToString().ToLower();
+                        finding.CariesProgression = ToothTissue.Pulpa.ToString().ToLower();
                         finding.SecondaryCaries = "0";
                         break;
                     case CariesCodeX.CariesSecondary:
@@ -1049,7 +1049,7 @@ namespace OPUS.UI.Main
             }
             else
             {
-                dentalStatus.ToothPartOrMissingPart = ToothPart.WholeTooth.ToString().ToLower();
+                dentalStatus.ToothPartOrMissingPart = ToothPart.Tooth.ToString().ToLower();
                 dentalStatus.MissingToothAdditionalInformation = "";
             }
             bool success = _eraController.SetToothStatusInEArchive(_statusId, dentalStatus);
@@ -1089,7 +1089,7 @@ namespace OPUS.UI.Main
             if (string.IsNullOrWhiteSpace(dentalStatus.ToothPartOrMissingPart) ||
                 (dentalStatus.ToothPartOrMissingPart != ToothPart.Prosthesis.ToString().ToLower()))
             {
-                dentalStatus.ToothPartOrMissingPart = ToothPart.WholeTooth.ToString().ToLower();
+                dentalStatus.ToothPartOrMissingPart = ToothPart.Tooth.ToString().ToLower();
             }
 
             if (dentalStatus.SupernumeraryTooth == null)
@@ -1124,7 +1124,7 @@ namespace OPUS.UI.Main
 
             text.SimpleText = _journalText;
 
-            diagnosis.Type = StructuredContentType.TextContent.ToString().ToLower();
+            diagnosis.Type = StructuredContentType.Text.ToString().ToLower();
             diagnosis.Text = text;
 
             return diagnosis;
@@ -1144,8 +1144,8 @@ namespace OPUS.UI.Main
             {
                 _icd10Code = _icd10Code.Substring(0, 3) + "." + _icd10Code.Substring(3);
             }
-            dg.Code = new SCNamedCode(CodedSystemType.ICD10, _icd10Code);
-            dg.Permanence = Permanence.Chronic.ToString();
+            dg.Code = new SCNamedCode(CodedSystemType.icd10, _icd10Code);
+            dg.Permanence = Permanence.permanent.ToString();
             dg.StartTime = DateTime.Now.ToString("yyyy-MM-dd");
             dg.Name = _journalText;
             if (EntryHasPrimaryDiagnosis())
@@ -1208,14 +1208,14 @@ namespace OPUS.UI.Main
                 if ((_surface & 0x3FF) != _surface) // 0x3FF = 1023
                 {
                     // root surface
-                    return AddInformationTextAsDentalContent(ref specificOid, TitleCodes.DentalContent, GetRootSurfaceFillingText());
+                    return AddInformationTextAsDentalContent(ref specificOid, TitleCodes.Status, GetRootSurfaceFillingText());
                 }
 
                 SCDentalStatus2 dentalStatus = GetDentalStatus(_editResponse, _toothNo);
                 if (string.IsNullOrWhiteSpace(dentalStatus.ToothPartOrMissingPart) ||
                     (dentalStatus.ToothPartOrMissingPart != ToothPart.Prosthesis.ToString().ToLower()))
                 {
-                    dentalStatus.ToothPartOrMissingPart = ToothPart.WholeTooth.ToString().ToLower();
+                    dentalStatus.ToothPartOrMissingPart = ToothPart.Tooth.ToString().ToLower();
                 }
 
                 if (dentalStatus.ToothFaceFindings == null)
@@ -1269,7 +1269,7 @@ namespace OPUS.UI.Main
                      (_kode == 20460) ||
                      (_kode == 20950))
             {
-                return AddAdditionalInformationForToothAsDentalContent(ref specificOid, TitleCodes.DentalContent);
+                return AddAdditionalInformationForToothAsDentalContent(ref specificOid, TitleCodes.Status);
             }
 
             return true;
@@ -1306,7 +1306,7 @@ namespace OPUS.UI.Main
 
             dentalStatus.ToothPartOrMissingPart = toothPart.ToString().ToLower();
 
-            CodedSystemType csType = CodedSystemType.OpusToothProstheticStructureType;
+            CodedSystemType csType = CodedSystemType.tooth_prosthetic_structure_type;
 
             if (dentalStatus.ToothProstheticStructures == null)
             {
@@ -1428,20 +1428,20 @@ namespace OPUS.UI.Main
             switch (this._kode)
             {
                 case 20000:
-                    return ToothAddedMaterial.ProToothAddedMaterialAmalgam;
+                    return ToothAddedMaterial.Amalgam;
                 case 20400:
-                    return ToothAddedMaterial.ProToothAddedMaterialTemporaryFillingMaterial;
+                    return ToothAddedMaterial.Temporary_material;
                 case 20200:
                 case 20300:
-                    return ToothAddedMaterial.ProToothAddedMaterialPorcelain;
+                    return ToothAddedMaterial.Ceramic;
                 case 20100:
-                    return ToothAddedMaterial.ProToothAddedMaterialOther;
+                    return ToothAddedMaterial.Other;
                 case 21100:
-                    return ToothAddedMaterial.ProToothAddedMaterialMetal;
+                    return ToothAddedMaterial.Metal;
                 case 21200:
-                    return ToothAddedMaterial.ProToothAddedMaterialMicrofilm;
+                    return ToothAddedMaterial.Microfilm;
                 default:
-                    return ToothAddedMaterial.ProToothAddedMaterialOther;
+                    return ToothAddedMaterial.Other;
             }
         }
 
@@ -1450,21 +1450,21 @@ namespace OPUS.UI.Main
             switch (this._kode)
             {
                 case 29600:
-                    return ToothAddedMaterial.ProToothAddedMaterialAmalgam;
+                    return ToothAddedMaterial.Amalgam;
                 case 29700:
-                    return ToothAddedMaterial.ProToothAddedMaterialCompositeMaterial;
+                    return ToothAddedMaterial.Composite_plastic;
                 case 29800:
-                    return ToothAddedMaterial.ProToothAddedMaterialGlassionomeCement;
+                    return ToothAddedMaterial.Glass_ionomer;
                 case 29850:
-                    return ToothAddedMaterial.ProToothAddedMaterialMicrofilm;
+                    return ToothAddedMaterial.Microfilm;
                 case 24500:
-                    return ToothAddedMaterial.ProToothAddedMaterialPorcelain;
+                    return ToothAddedMaterial.Ceramic;
                 case 25100:
                 case 26000:
                 case 26100:
-                    return ToothAddedMaterial.ProToothAddedMaterialOther;
+                    return ToothAddedMaterial.Other;
                 default:
-                    return ToothAddedMaterial.ProToothAddedMaterialUnknown;
+                    return ToothAddedMaterial.None;
             }
         }
 
@@ -1482,7 +1482,7 @@ namespace OPUS.UI.Main
                 case 29600:
                 case 29700:
                 case 29850:
-                    return ToothAddedMaterialPurpose.VestibularCoronalFilling;
+                    return ToothAddedMaterialPurpose.Filling;
                 case 20200:
                 case 24500:
                     return ToothAddedMaterialPurpose.OcclusalStructures;
@@ -1505,9 +1505,9 @@ namespace OPUS.UI.Main
 
             DateTime treatmentDateTime = _treatmentDate.HasValue ? _treatmentDate.Value : _date;
 
-            treatment.Code = new SCNamedCode(CodedSystemType.TOP, _internalCode);
+            treatment.Code = new SCNamedCode(CodedSystemType.oral_treatment, _internalCode);
             treatment.Time = treatmentDateTime.ToString("yyyy-MM-dd");
-            treatment.State = ArchiveTreatmentState.Completed.ToString().ToLower();
+            treatment.State = ArchiveTreatmentState.Performed.ToString().ToLower();
             treatment.Type = ArchiveTreatmentType.Normal.ToString().ToLower();
             treatment.Teeth = new List<SCTreatmentTooth>();
 
@@ -1561,7 +1561,7 @@ namespace OPUS.UI.Main
             string implantBatchId = string.Empty;
 
             ToothAddedMaterial material = GetPatchingMaterialTreatment();
-            if (material != ToothAddedMaterial.ProToothAddedMaterialUnknown)
+            if (material != ToothAddedMaterial.None)
             {
                 patchingMaterial = material.ToString().ToLower();
             }
@@ -1577,26 +1577,26 @@ namespace OPUS.UI.Main
             switch (kode)
             {
                 case 26200:
-                    prosthesisMaterial = ToothAddedMaterial.ProToothAddedMaterialPorcelain.ToString().ToLower();
+                    prosthesisMaterial = ToothAddedMaterial.Ceramic.ToString().ToLower();
                     break;
                 case 26300:
-                    prosthesisMaterial = ToothAddedMaterial.ProToothAddedMaterialPorcelain.ToString().ToLower();
+                    prosthesisMaterial = ToothAddedMaterial.Ceramic.ToString().ToLower();
                     toothCrownType = ToothCrownType.Supercrown.ToString().ToLower();
                     break;
                 case 26600:
-                    prosthesisMaterial = ToothAddedMaterial.ProToothAddedMaterialPorcelain.ToString().ToLower();
+                    prosthesisMaterial = ToothAddedMaterial.Ceramic.ToString().ToLower();
                     break;
                 case 26400:
-                    prosthesisMaterial = ToothAddedMaterial.ProToothAddedMaterialPorcelain.ToString().ToLower();
+                    prosthesisMaterial = ToothAddedMaterial.Ceramic.ToString().ToLower();
                     break;
                 case 26500:
-                    prosthesisMaterial = ToothAddedMaterial.ProToothAddedMaterialPorcelain.ToString().ToLower();
+                    prosthesisMaterial = ToothAddedMaterial.Ceramic.ToString().ToLower();
                     break;
                 case 28200:
-                    prosthesisMaterial = ToothAddedMaterial.ProToothAddedMaterialPorcelain.ToString().ToLower();
+                    prosthesisMaterial = ToothAddedMaterial.Ceramic.ToString().ToLower();
                     break;
                 case 28300:
-                    prosthesisMaterial = ToothAddedMaterial.ProToothAddedMaterialPorcelain.ToString().ToLower();
+                    prosthesisMaterial = ToothAddedMaterial.Ceramic.ToString().ToLower();
                     break;
             }
 
@@ -1619,13 +1619,13 @@ namespace OPUS.UI.Main
                 case "SPC25":
                 case "SPB15":
                 case "SPB25":
-                    prosthesisMaterial = ToothAddedMaterial.ProToothAddedMaterialPorcelain.ToString().ToLower();
+                    prosthesisMaterial = ToothAddedMaterial.Ceramic.ToString().ToLower();
                     toothCrownType = ToothCrownType.Supercrown.ToString().ToLower();
                     implantId = "unknown";
                     implantBatchId = "0";
                     break;
                 case "SPB28":
-                    prosthesisMaterial = ToothAddedMaterial.ProToothAddedMaterialPorcelain.ToString().ToLower();
+                    prosthesisMaterial = ToothAddedMaterial.Ceramic.ToString().ToLower();
                     toothCrownType = ToothCrownType.Supercrown.ToString().ToLower();
                     break;
             }
@@ -1695,7 +1695,7 @@ namespace OPUS.UI.Main
             if ((surface & 1) == 1 ||
                 (surface & 2) == 2)
             {
-                list.Add(ToothSurface.BuccalLabial);
+                list.Add(ToothSurface.Buccal_or_labial);
             }
             if ((surface & 4) == 4)
             {
@@ -1711,7 +1711,7 @@ namespace OPUS.UI.Main
                 (surface & 64) == 64 ||
                 (surface & 128) == 128)     // Four priority codes for L (LV=8 or LOF=9 or LF=46 or LD=53)
             {
-                list.Add(ToothSurface.LingualPalatal);
+                list.Add(ToothSurface.Lingual_or_palatal);
             }
             if ((surface & 32) == 32)
             {
@@ -1734,13 +1734,13 @@ namespace OPUS.UI.Main
                     case ToothSurface.Mesial:
                         list.Add("Mesiaalipinta");
                         break;
-                    case ToothSurface.BuccalLabial:
+                    case ToothSurface.Buccal_or_labial:
                         list.Add("Bukkaali- tai labiaalipinta");
                         break;
                     case ToothSurface.Distal:
                         list.Add("Distaalipinta");
                         break;
-                    case ToothSurface.LingualPalatal:
+                    case ToothSurface.Lingual_or_palatal:
                         list.Add("Linguaali- tai palatinaalipinta");
                         break;
                 }
@@ -1901,7 +1901,7 @@ namespace OPUS.UI.Main
             {
                 if (!string.IsNullOrWhiteSpace(statusId) && (!isDeleted))
                 {
-                    _dataController.StalsaNixRowIsUpdatedFlag(this._journalId, updated: true);
+                    _dataController.StalsaNixRowIsUpdatedFlag(this._journalId, isUpdated: true);
                 }
             }
             else
@@ -1940,13 +1940,13 @@ namespace OPUS.UI.Main
                     // the deletion flag stays.
                     if (isDeleted)
                     {
-                        _dataController.StalsaNixRowIsUpdatedFlag(_journalId, updated: false);
+                        _dataController.StalsaNixRowIsUpdatedFlag(_journalId, isUpdated: false);
                     }
                 }
                 else if (!isDeleted)
                 {
                     // Modification failed, set journal row to be synced later..
-                    _dataController.StalsaNixRowIsUpdatedFlag(_journalId, updated: true);
+                    _dataController.StalsaNixRowIsUpdatedFlag(_journalId, isUpdated: true);
                 }
             }
             else
@@ -1978,7 +1978,7 @@ namespace OPUS.UI.Main
                     {
                         return ModifyTreatment(ref specificOid);
                     }
-                    return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.DentalContent, GetUserDefinedCodeText());
+                    return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.Status, GetUserDefinedCodeText());
                 }
                 else if ((_kode >= 20000) && (_kode < 22000))
                 {
@@ -2074,13 +2074,13 @@ namespace OPUS.UI.Main
                 _kode == 20460 ||
                 _kode == 20950)
             {
-                return ModifyAdditionalInformationForToothAsDentalContent(specificOid, TitleCodes.DentalContent);
+                return ModifyAdditionalInformationForToothAsDentalContent(specificOid, TitleCodes.Status);
             }
 
             if ((_surface & 0x3FF) != _surface) // 0x3FF = 1023
             {
                 // root surface
-                return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.DentalContent, GetRootSurfaceFillingText());
+                return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.Status, GetRootSurfaceFillingText());
             }
 
             // The delete only changes the cached status unless the tooth changed. The following
@@ -2127,7 +2127,7 @@ namespace OPUS.UI.Main
                     ToothAddedMaterialPurpose purpose = GetPurposeType();
                     ToothAddedMaterial material = GetPatchingMaterial(isNormalTreatment);
 
-                    if (material == ToothAddedMaterial.ProToothAddedMaterialUnknown)
+                    if (material == ToothAddedMaterial.None)
                     {
                         return true;
                     }
@@ -2164,7 +2164,7 @@ namespace OPUS.UI.Main
                     dentalStatus.ToothProstheticStructures = new List<SCToothProstheticStructure>();
                 }
 
-                dentalStatus.ToothPartOrMissingPart = ToothPart.WholeTooth.ToString().ToLower();
+                dentalStatus.ToothPartOrMissingPart = ToothPart.Tooth.ToString().ToLower();
                 if (save)
                 {
                     success = _eraController.SetToothStatusInEArchive(_statusId, dentalStatus);
@@ -2208,14 +2208,14 @@ namespace OPUS.UI.Main
             // Fillings on root surface
             if (IsFillingCode(_internalCode) && IsRootSurface(_surface))
             {
-                return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.DentalContent, GetRootSurfaceFillingText());
+                return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.Status, GetRootSurfaceFillingText());
             }
             /*
              * Handle expired codes as user defined codes 
              */
             else if (IsExpiredCode(_internalCode))
             {
-                return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.DentalContent, GetExpiredCodeText());
+                return ModifyInformationTextAsDentalContent(specificOid, TitleCodes.Status, GetExpiredCodeText());
             }
 
             // The old tooth and surface status must be cleared before the new treatment is
@@ -2282,7 +2282,7 @@ namespace OPUS.UI.Main
                 }
                 else
                 {
-                    _dataController.StalsaNixRowIsDeletedFlag(journalId, deleted: true);
+                    _dataController.StalsaNixRowIsDeletedFlag(journalId, isDeleted: true);
                 }
             }
         }
@@ -2311,7 +2311,7 @@ namespace OPUS.UI.Main
                 }
                 else if (!(success = DeleteExistingJournalRow(journalId, specificOid)))
                 {
-                    _dataController.StalsaNixRowIsDeletedFlag(journalId, deleted: true);
+                    _dataController.StalsaNixRowIsDeletedFlag(journalId, isDeleted: true);
                 }
                 else
                 {
@@ -3380,7 +3380,7 @@ namespace OPUS.UI.Main
                 _serviceEventOid = serviceEventOid;
                 if (!string.IsNullOrWhiteSpace(entryOid))
                 {
-                    DentalStatusEditMode editMode = DentalStatusEditMode.ExistingEntry;
+                    DentalStatusEditMode editMode = DentalStatusEditMode.Edit_existing;
                     _editResponse = _eraController.EditDentalStatus(out _defaultServiceEventOid, ref _serviceEventOid,
                         editMode, "", entryOid);
                     // An entry that already exists in the archive is not the pending entry, so the
@@ -3396,7 +3396,7 @@ namespace OPUS.UI.Main
                     }
                     else
                     {
-                        DentalStatusEditMode editMode = DentalStatusEditMode.ExistingStatus;
+                        DentalStatusEditMode editMode = DentalStatusEditMode.Continue_unfinished;
                         _editResponse = _eraController.EditDentalStatus(out _defaultServiceEventOid, ref _serviceEventOid,
                             editMode, statusId, "");
                         // The fresh object is cached when it belongs to the pending status, so
@@ -3424,7 +3424,7 @@ namespace OPUS.UI.Main
                         }
                         else
                         {
-                            DentalStatusEditMode editMode = DentalStatusEditMode.ExistingStatus;
+                            DentalStatusEditMode editMode = DentalStatusEditMode.Continue_unfinished;
                             statusId = _pendingStatusId;
                             // The default service event, when there is one, is preferred, so the
                             // pending status reopens under the event it was created in.
@@ -3444,7 +3444,7 @@ namespace OPUS.UI.Main
                         }
                         if (!string.IsNullOrWhiteSpace(newServiceEventOid))
                         {
-                            DentalStatusEditMode editMode = DentalStatusEditMode.NewServiceEvent;
+                            DentalStatusEditMode editMode = DentalStatusEditMode.New_partial;
                             // Unsent clinical examination rows of that day that were never sent
                             // decide whether the new event also carries a full dental status.
                             // dsUnsent must not be null on this path. SavePendingEntry passes
@@ -3455,7 +3455,7 @@ namespace OPUS.UI.Main
                             if ((dsUnsentExams.Count() > 0) &&
                                 (HasUnsetExamsForFullDentalStatus(dsUnsentExams.ToArray())))
                             {
-                                editMode = DentalStatusEditMode.NewServiceEventAndFullDentalStatus;
+                                editMode = DentalStatusEditMode.New_full;
                             }
                             _serviceEventOid = newServiceEventOid;
                             _editResponse = _eraController.EditDentalStatus(out _defaultServiceEventOid, ref _serviceEventOid,
@@ -3467,14 +3467,14 @@ namespace OPUS.UI.Main
                         // Today with no pending status: a new service event is created and becomes
                         // the pending entry below, so later rows of the day gather in it.
                         isNewPendingEntry = true;
-                        DentalStatusEditMode editMode = DentalStatusEditMode.NewServiceEvent;
+                        DentalStatusEditMode editMode = DentalStatusEditMode.New_partial;
                         IEnumerable<DataRow> dsUnsentExams = dsUnsent.Tables[0]
                             .Select("Status_ID IS NULL AND Entry_OID IS NULL AND OpusCode = 24000")   // Clinical Examination
                             .Where(row => row.Field<DateTime>("Dato").Date == DateTime.Now.Date);
                         if ((dsUnsentExams.Count() > 0) &&
                             (HasUnsetExamsForFullDentalStatus(dsUnsentExams.ToArray())))
                         {
-                            editMode = DentalStatusEditMode.NewServiceEventAndFullDentalStatus;
+                            editMode = DentalStatusEditMode.New_full;
                         }
                         _serviceEventOid = string.Empty;
                         _editResponse = _eraController.EditDentalStatus(out _defaultServiceEventOid, ref _serviceEventOid,

@@ -69,7 +69,9 @@ namespace Rallavik.EPrescription.Finnish
         Small_operation,
         Mouth_operation,
         Advanced_operation,
-        Imaging_study
+        Imaging_study,
+        // sent by 032's EArchiveFunctions (the lower-cased name is the value sent)
+        Normal
     }
 
     public enum BoneAmountAroundImplant
@@ -199,7 +201,9 @@ namespace Rallavik.EPrescription.Finnish
     {
         Exception,
         ErrorResponse,
-        OtherError
+        OtherError,
+        // 032's EArchiveFunctions reads the eRA's error response (its protocol codes 407/409) under this name.
+        EraProtocol = ErrorResponse
     }
     public enum FurcationDefectGrade
     {
@@ -324,7 +328,9 @@ namespace Rallavik.EPrescription.Finnish
     public enum PeriodontalPocketDepth
     {
         At_least_4mm_but_not_to_apex,
-        To_apex
+        To_apex,
+        // sent by 032's EArchiveFunctions (the lower-cased name is the value sent)
+        Depth
     }
     public enum PeriodontalPocketMeasurementPoint
     {
@@ -485,7 +491,10 @@ namespace Rallavik.EPrescription.Finnish
         Ceramic,
         Acrylic,
         Temporary_material,
-        Other
+        Other,
+        // sent by 032's EArchiveFunctions (the lower-cased name is the value sent)
+        Metal,
+        Microfilm
     }
 
     public enum ToothAddedMaterialPurpose
@@ -493,18 +502,25 @@ namespace Rallavik.EPrescription.Finnish
         Filling,
         Facade,
         Coating,
-        Other
+        Other,
+        // sent by 032's EArchiveFunctions (the lower-cased name is the value sent)
+        OcclusalStructures,
+        MesiaNearsidedRestoration
     }
     public enum ToothCrownType
     {
         Screwed,
-        Cementable
+        Cementable,
+        // sent by 032's EArchiveFunctions (the lower-cased name is the value sent)
+        Supercrown
     }
     public enum ToothDevelopmentStage
     {
         Root_tip_open,
         Root_tip_closed,
-        Follicle_state
+        Follicle_state,
+        // sent by 032's EArchiveFunctions (the lower-cased name is the value sent)
+        EarlyMixedDentition
     }
     public enum ToothDevelopmentalDisorder
     {
@@ -550,7 +566,9 @@ namespace Rallavik.EPrescription.Finnish
         Root,
         Implant,
         Missing,
-        Partial
+        Partial,
+        // sent by 032's EArchiveFunctions (the lower-cased name is the value sent)
+        Prosthesis
     }
     public enum ToothRootCanalFillingMaterial
     {
@@ -577,6 +595,8 @@ namespace Rallavik.EPrescription.Finnish
         Enamel,
         Dentin,
         Cement,
-        Pulpa
+        Pulpa,
+        // sent by 032's EArchiveFunctions (the lower-cased name is the value sent)
+        DeepDentin
     }
 }

@@ -6,7 +6,12 @@ namespace OPUS.BusinessLogic.Enums.Finland
         General,
         Add,
         Modify,
-        Delete
+        Delete,
+        // The names 032's EArchiveFunctions reads (another version's): a row sent, changed, or an error of no one operation.
+        Insert = Add,
+        Update = Modify,
+        Edit = Modify,
+        Unknown = General
     }
 
     public enum TreatmentPlanStatus
