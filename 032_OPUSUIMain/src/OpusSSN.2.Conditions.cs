@@ -1,6 +1,3 @@
-// GetConditions builds search conditions in another version's Condition model (CondCompareType.Equal, CondOperandType.Constant/Field,
-// CondFunctionType.Birthday/BirthMonth/BirthDay/PNo); 022's Condition has other members (data types Text/Number/Date,
-// operators Equal/LIKE, functions Left/Right/Year/Month/Day) and builds its SQL from them. Left out (see OPUS.UI.Main.csproj).
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -38,34 +35,34 @@ namespace OPUS.UI.Main
 						sDay.Length == 2 && sNo.Length == 4)
 					{
 						OPUS.Data.Main.Condition cond;
-						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Constant,
+						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Text, 0, OPUS.Data.Main.CondOperandType.LIKE,
 							"Customer", "C", sCentury + sYear + sMonth + sDay + "_" + sNo);
 						al.Add(cond);
 					}
 					else if (sYear.Length == 2)
 					{
 						OPUS.Data.Main.Condition cond;
-						cond = new OPUS.Data.Main.Condition("BirthDate", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Field, "Customer", "C", sCentury + sYear);
-						cond.Function = OPUS.Data.Main.CondFunctionType.Birthday;
+						cond = new OPUS.Data.Main.Condition("BirthDate", OPUS.Data.Main.CondCompareType.Number, 0, OPUS.Data.Main.CondOperandType.Equal, "Customer", "C", sCentury + sYear);
+						cond.Function = OPUS.Data.Main.CondFunctionType.Year;
 						al.Add(cond);
 						if (sMonth.Length == 2)
 						{
-							cond = new OPUS.Data.Main.Condition("BirthDate", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Field, "Customer", "C", sMonth);
-							cond.Function = OPUS.Data.Main.CondFunctionType.BirthMonth;
+							cond = new OPUS.Data.Main.Condition("BirthDate", OPUS.Data.Main.CondCompareType.Number, 0, OPUS.Data.Main.CondOperandType.Equal, "Customer", "C", sMonth);
+							cond.Function = OPUS.Data.Main.CondFunctionType.Month;
 							al.Add(cond);
 
 							if (sDay.Length == 2)
 							{
-								cond = new OPUS.Data.Main.Condition("BirthDate", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Field, "Customer", "C", sDay);
-								cond.Function = OPUS.Data.Main.CondFunctionType.BirthDay;
+								cond = new OPUS.Data.Main.Condition("BirthDate", OPUS.Data.Main.CondCompareType.Number, 0, OPUS.Data.Main.CondOperandType.Equal, "Customer", "C", sDay);
+								cond.Function = OPUS.Data.Main.CondFunctionType.Day;
 								al.Add(cond);
 
 								// Number conditions are added only for a five-digit number, the
 								// length the Norwegian format allows.
 								if (sNo.Length == 5)
 								{
-									cond = new OPUS.Data.Main.Condition("PersonalNo", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Field, "Customer", "C", sNo);
-									cond.Function = OPUS.Data.Main.CondFunctionType.PNo;
+									cond = new OPUS.Data.Main.Condition("PersonalNo", OPUS.Data.Main.CondCompareType.Number, 0, OPUS.Data.Main.CondOperandType.Equal, "Customer", "C", sNo);
+									cond.Function = OPUS.Data.Main.CondFunctionType.None;
 									al.Add(cond);
 								}
 							}
@@ -101,7 +98,7 @@ namespace OPUS.UI.Main
 						}
 
 						OPUS.Data.Main.Condition cond;
-						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Constant,
+						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Text, 0, OPUS.Data.Main.CondOperandType.LIKE,
 							"Customer", "C", sDay + sMonth + sYear + sNo);
 						al.Add(cond);
 					}
@@ -112,7 +109,7 @@ namespace OPUS.UI.Main
 						sDay.Length == 2 && sNo.Length == 4)
 					{
 						OPUS.Data.Main.Condition cond;
-						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Constant,
+						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Text, 0, OPUS.Data.Main.CondOperandType.LIKE,
 							"Customer", "C", sYear + sMonth + sDay + "_" + sNo);
 						al.Add(cond);
 					}
@@ -144,7 +141,7 @@ namespace OPUS.UI.Main
 						}
 
 						OPUS.Data.Main.Condition cond;
-						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Constant,
+						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Text, 0, OPUS.Data.Main.CondOperandType.LIKE,
 							"Customer", "C", sDay + sMonth + sCentury + sYear + sNo);
 						al.Add(cond);
 					}
@@ -177,7 +174,7 @@ namespace OPUS.UI.Main
 					{
 						// complete personal no
 						OPUS.Data.Main.Condition cond;
-						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Constant,
+						cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Text, 0, OPUS.Data.Main.CondOperandType.LIKE,
 							"Customer", "C", sDateInPNo + "_" + sRestOfPNo);
 						al.Add(cond);
 					}
@@ -189,7 +186,7 @@ namespace OPUS.UI.Main
 							if (sDateInPNo.Length > 0)
 							{
 								OPUS.Data.Main.Condition cond;
-								cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Constant,
+								cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Text, 0, OPUS.Data.Main.CondOperandType.LIKE,
 									"Customer", "C", sDateInPNo + "%");
 								al.Add(cond);
 							}
@@ -200,7 +197,7 @@ namespace OPUS.UI.Main
 							if (sRestOfPNo.Length > 0)
 							{
 								OPUS.Data.Main.Condition cond;
-								cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Constant,
+								cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Text, 0, OPUS.Data.Main.CondOperandType.LIKE,
 									"Customer", "C", "%-" + sRestOfPNo + "%");
 								al.Add(cond);
 							}
@@ -214,7 +211,7 @@ namespace OPUS.UI.Main
 				if (sSSN.Length > 0)
 				{
 					OPUS.Data.Main.Condition cond;
-					cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Equal, 0, OPUS.Data.Main.CondOperandType.Constant,
+					cond = new OPUS.Data.Main.Condition("DisplayedPersonalNo", OPUS.Data.Main.CondCompareType.Text, 0, OPUS.Data.Main.CondOperandType.LIKE,
 						"Customer", "C", sSSN + "%");
 					al.Add(cond);
 				}

@@ -601,29 +601,29 @@ namespace OPUS.UI.Main
             arrCondition = new Conditions();
             if (SSN.Length != 0)
             {
-                arrCondition.Add(new Condition("SSN", CondCompareType.Like, (short)0, CondOperandType.Constant, viewSuffix, "", (SSN + "%")));
+                arrCondition.Add(new Condition("SSN", CondCompareType.Text, (short)0, CondOperandType.LIKE, viewSuffix, "", (SSN + "%")));
             }
             if (familySSN.Length != 0)
             {
-                arrCondition.Add(new Condition("FamilySSN", CondCompareType.Like, (short)0, CondOperandType.Constant, viewSuffix, "", (familySSN + "%")));
+                arrCondition.Add(new Condition("FamilySSN", CondCompareType.Text, (short)0, CondOperandType.LIKE, viewSuffix, "", (familySSN + "%")));
             }
             if (lastName.Length != 0)
             {
-                arrCondition.Add(new Condition("LastName", CondCompareType.Like, (short)0, CondOperandType.Constant, viewSuffix, "", (lastName + "%")));
+                arrCondition.Add(new Condition("LastName", CondCompareType.Text, (short)0, CondOperandType.LIKE, viewSuffix, "", (lastName + "%")));
             }
             if (firstName.Length != 0)
             {
-                arrCondition.Add(new Condition("FirstName", CondCompareType.Like, (short)0, CondOperandType.Constant, viewSuffix, "", (firstName + "%")));
+                arrCondition.Add(new Condition("FirstName", CondCompareType.Text, (short)0, CondOperandType.LIKE, viewSuffix, "", (firstName + "%")));
             }
             if (address.Length != 0)
             {
                 // Address and postal code are matched on the Address table; the other fields use
                 // the NatReg view.
-                arrCondition.Add(new Condition("Address", CondCompareType.Like, (short)0, CondOperandType.Constant, "Address", "", (address + "%")));
+                arrCondition.Add(new Condition("Address", CondCompareType.Text, (short)0, CondOperandType.LIKE, "Address", "", (address + "%")));
             }
             if (postalCode.Length != 0)
             {
-                arrCondition.Add(new Condition("PostalCode", CondCompareType.Like, (short)0, CondOperandType.Constant, "Address", "", (postalCode + "%")));
+                arrCondition.Add(new Condition("PostalCode", CondCompareType.Text, (short)0, CondOperandType.LIKE, "Address", "", (postalCode + "%")));
             }
             // SSN control conditions are added after the text fields and combined with them.
             foreach (Condition cond in arrCond)
@@ -790,19 +790,19 @@ namespace OPUS.UI.Main
                     table = "Customer";
                     // The ActorID condition is added alongside the fuzzy name match for the record
                     // being saved.
-                    _arrCondition.Add(new Condition("ActorID", CondCompareType.Like, 0, CondOperandType.Value, table, "", actorID.ToString()));
-                    _arrCondition.Add(new Condition("CompanyName", CondCompareType.Like, 0, CondOperandType.FuzzyText, table, "", companyName));
+                    _arrCondition.Add(new Condition("ActorID", CondCompareType.Number, 0, CondOperandType.NotEqual, table, "", actorID.ToString()));
+                    _arrCondition.Add(new Condition("CompanyName", CondCompareType.Text, 0, CondOperandType.LIKE, table, "", companyName));
                     _arrOrderBy.Add(new OrderBy("CompanyName", OrderByType.Ascending, table, ""));
                     break;
 
                 case ActorType.Employee:
                 case ActorType.NatReg:
                     table = "Customer";
-                    _arrCondition.Add(new Condition("ActorID", CondCompareType.Like, 0, CondOperandType.Value, table, ""
+                    _arrCondition.Add(new Condition("ActorID", CondCompareType.Number, 0, CondOperandType.NotEqual, table, ""
                         , actorID.ToString()));
-                    _arrCondition.Add(new Condition("LastName", CondCompareType.Like, 0, CondOperandType.FuzzyText, table,
+                    _arrCondition.Add(new Condition("LastName", CondCompareType.Text, 0, CondOperandType.LIKE, table,
                                                     "", lastName));
-                    _arrCondition.Add(new Condition("FirstName", CondCompareType.Like, 0, CondOperandType.FuzzyText, table,
+                    _arrCondition.Add(new Condition("FirstName", CondCompareType.Text, 0, CondOperandType.LIKE, table,
                                                     "", firstName));
                     _arrOrderBy.Add(new OrderBy(orderLastName, OrderByType.Ascending, table, ""));
                     _arrOrderBy.Add(new OrderBy(orderFirstName, OrderByType.Ascending, table, ""));
@@ -815,21 +815,21 @@ namespace OPUS.UI.Main
                     if (ssn.Length != 0)
                     {
                         ssnSearch = true;
-                        _arrCondition.Add(new Condition("PersonalNo", CondCompareType.Like, 0, CondOperandType.FuzzyText, table, "C", ssn));
+                        _arrCondition.Add(new Condition("PersonalNo", CondCompareType.Text, 0, CondOperandType.LIKE, table, "C", ssn));
                     }
                     else
                     {
                         if ((lastName.Length != 0) && (firstName.Length != 0))
                         {
-                            _arrCondition.Add(new Condition("LastName", CondCompareType.Like, 0, CondOperandType.FuzzyText, table, "C", lastName));
-                            _arrCondition.Add(new Condition("FirstName", CondCompareType.Like, 0, CondOperandType.FuzzyText, table, "C", firstName));
+                            _arrCondition.Add(new Condition("LastName", CondCompareType.Text, 0, CondOperandType.LIKE, table, "C", lastName));
+                            _arrCondition.Add(new Condition("FirstName", CondCompareType.Text, 0, CondOperandType.LIKE, table, "C", firstName));
                         }
                     }
                     // ActorID is added only when other conditions exist. An actor ID alone must
                     // not trigger a query, or an empty name and SSN would still search.
                     if (_arrCondition.Count != 0)
                     {
-                        _arrCondition.Add(new Condition("ActorID", CondCompareType.Like, 0, CondOperandType.Value, table, "C", actorID.ToString()));
+                        _arrCondition.Add(new Condition("ActorID", CondCompareType.Number, 0, CondOperandType.NotEqual, table, "C", actorID.ToString()));
                     }
 
                     _arrOrderBy.Add(new OrderBy(orderLastName, OrderByType.Ascending, table, "C"));
@@ -840,17 +840,17 @@ namespace OPUS.UI.Main
                     table = "Customer";
                     if (companyName.Length != 0)
                     {
-                        _arrCondition.Add(new Condition("CompanyName", CondCompareType.Like, 0, CondOperandType.FuzzyText, table, "", companyName));
+                        _arrCondition.Add(new Condition("CompanyName", CondCompareType.Text, 0, CondOperandType.LIKE, table, "", companyName));
                     }
                     if ((lastName.Length != 0) && (firstName.Length != 0))
                     {
-                        _arrCondition.Add(new Condition("LastName", CondCompareType.Like, 0, CondOperandType.FuzzyText, table, "", lastName));
-                        _arrCondition.Add(new Condition("FirstName", CondCompareType.Like, 0, CondOperandType.FuzzyText, table, "", firstName));
+                        _arrCondition.Add(new Condition("LastName", CondCompareType.Text, 0, CondOperandType.LIKE, table, "", lastName));
+                        _arrCondition.Add(new Condition("FirstName", CondCompareType.Text, 0, CondOperandType.LIKE, table, "", firstName));
                     }
                     // Same rule as for Patient: the ActorID condition is never the only one.
                     if (_arrCondition.Count != 0)
                     {
-                        _arrCondition.Add(new Condition("ActorID", CondCompareType.Like, 0, CondOperandType.Value, table, "", actorID.ToString()));
+                        _arrCondition.Add(new Condition("ActorID", CondCompareType.Number, 0, CondOperandType.NotEqual, table, "", actorID.ToString()));
                     }
                     _arrOrderBy.Add(new OrderBy("CompanyName", OrderByType.Ascending, table, ""));
                     _arrOrderBy.Add(new OrderBy(orderLastName, OrderByType.Ascending, table, ""));

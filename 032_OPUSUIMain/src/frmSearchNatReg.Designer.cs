@@ -1,6 +1,6 @@
 using System.Windows.Forms;
 using OPUS.UI.General;
-using OPUS.DataAccess.Enums;
+// stands nowhere: using OPUS.DataAccess.Enums; (its setting names are in SearchNatRegSettings.Written.cs)
 
 namespace OPUS.UI.Main
 {
@@ -762,7 +762,7 @@ namespace OPUS.UI.Main
             // 
             // mtxtSSN
             // 
-            this.mtxtSSN.Culture = new System.Globalization.CultureInfo(OPUS.UI.Main.Properties.Resources.frmSelectFromCheckedListBox_Text);
+            this.mtxtSSN.Culture = System.Globalization.CultureInfo.CurrentCulture;
             this.mtxtSSN.Font = new System.Drawing.Font("Microsoft Sans Serif", 8.25F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
             this.mtxtSSN.Location = new System.Drawing.Point(120, 19);
             this.mtxtSSN.Mask = "000000-0000";

@@ -5,6 +5,8 @@ namespace OPUS.Data.Main
     {
         None = 0,
         Asc = 1,
-        Desc = 2
+        Desc = 2,
+        // 032's SearchNatRegUI reads the ascending order under this name
+        Ascending = Asc
     }
 }
