@@ -8,7 +8,7 @@ using OPUS.Global;
 using OPUS.UI.General;
 
 
-using Rallavik.EPrescription.Finnish.ValueLists;
+// stands nowhere: using Rallavik.EPrescription.Finnish.ValueLists; (nothing here uses it)
 
 using OPUS.Main;
 using System.Diagnostics;
@@ -17,7 +17,7 @@ using OPUS.General;
 
 using System.IO;
 
-using OPUS.Business;
+// stands nowhere: using OPUS.Business; (nothing here uses it)
 
 namespace OPUS.UI.Main
 {

@@ -1228,6 +1228,7 @@ namespace OPUS.Main
             this.mnuLicense.Size = new Size(239, 22);
             this.mnuLicense.Text = "Import License";
             this.mnuLicense.Visible = false;
+            this.mnuLicense.Click += new System.EventHandler(this.mnuLicense_Click);
             //
             // mnuExternalServicesDatabase
             //

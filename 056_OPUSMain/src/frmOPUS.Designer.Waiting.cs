@@ -184,8 +184,6 @@ namespace OPUS.Main
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
-            // line 1290
-            this.mnuLicense.Click += new System.EventHandler(mnuLicense_Click);
             // line 1297
             this.mnuExternalServicesDatabase.Click += new System.EventHandler(mnuExternalServicesDatabase_Click);
             // line 1326

@@ -336,6 +336,19 @@ namespace OPUS.Main
             }
         }
 
+        /// <summary>Options - All providers > Import license: 032's licence import (a licence file into the database, for the licence check to read).</summary>
+        private void mnuLicense_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                new OPUS.UI.Main.LicenseUI().Import();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
+
         /// <summary>Options - All providers > Database manager: 068's database manager on the logged-in database.</summary>
         private void mnuDBManager_Click(object sender, EventArgs e)
         {
