@@ -183,7 +183,9 @@ namespace Syncfusion.Windows.Controls.Grid
     public enum GridSelectionMode
     {
         None,
-        One
+        One,
+        // 006's school picker lets several rows be chosen (ctrl/shift), as a DataGrid's extended selection
+        MultiExtended
     }
 
     public partial class GridDataStyleInfo

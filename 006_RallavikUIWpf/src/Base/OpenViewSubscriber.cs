@@ -47,6 +47,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenRemittanceEventArgs), new[] { "Windows.frmRemittance" } },
             { typeof(OpenRemittanceResponseEventArgs), new[] { "Windows.frmRemittanceResponse" } },
             { typeof(OpenSearchFreeWorkPeriodsEventArgs), new[] { "Windows.frmSearchFreeWorkPeriods" } },
+            // The school picker of 055's appointment statistics and 007's tooth-health report (chosen schools into the args' ResultList).
+            { typeof(OpenSchoolsEventArgs), new[] { "View.SchoolsView", "ViewModel.SchoolsViewModel" } },
             { typeof(OpenSelectHomeAndSectionEventArgs), new[] { "Windows.frmSelectHomeAndSection" } },
             { typeof(OpenSmsStatusEventArgs), new[] { "View.SmsStatusView" } },
         };
