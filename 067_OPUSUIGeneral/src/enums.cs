@@ -283,7 +283,9 @@ namespace OPUS.UI.General
 		Default = Standard,
 		Recall_7007 = RecallCard,
 		// 062's HelfoReports prints the copy of the HELFO claim forms (the scanned claim pages) with it: the claim form type.
-		HelfoKbKopi = Trygdeskjema
+		HelfoKbKopi = Trygdeskjema,
+		// 006's DeviationViewModel prints a journal line's deviation report (rptDeviationReport) with it: a plain report, the Standard profile.
+		AReport = Standard
 	}
 
 	/// <summary>

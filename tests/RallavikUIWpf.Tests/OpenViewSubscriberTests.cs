@@ -64,6 +64,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenDistrictEventArgs), new[] { "Rallavik.UI.Wpf.View.DistrictView", "Rallavik.UI.Wpf.ViewModel.DistrictViewModel" } },
                 { typeof(OpenBusinessResourceEventArgs), new[] { "Rallavik.UI.Wpf.View.BusinessResourceView", "Rallavik.UI.Wpf.ViewModel.BusinessResourceViewModel" } },
                 { typeof(OpenEprescriptionNorwayEventArgs), new[] { "Rallavik.UI.Wpf.View.EprescriptionNorwayView", "Rallavik.UI.Wpf.ViewModel.EprescriptionNorwayViewModel" } },
+                { typeof(OpenDeviationEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationView", "Rallavik.UI.Wpf.ViewModel.DeviationViewModel" } },
                 { typeof(OpenSchoolsEventArgs), new[] { "Rallavik.UI.Wpf.View.SchoolsView", "Rallavik.UI.Wpf.ViewModel.SchoolsViewModel" } },
                 // a view model that opens its own window
                 { typeof(OpenBookingModelAndPreblockListEventArgs), new[] { "Rallavik.UI.Wpf.ViewModel.BookingModelAndPreblockListViewModel" } },

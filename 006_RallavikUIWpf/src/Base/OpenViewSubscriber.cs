@@ -29,6 +29,8 @@ namespace Rallavik.UI.Wpf.Base
             { typeof(OpenBusinessResourceEventArgs), new[] { "View.BusinessResourceView", "ViewModel.BusinessResourceViewModel" } },
             { typeof(OpenCountyInvoicingEventArgs), new[] { "Windows.frmCountyInvoicing" } },
             { typeof(OpenCustomerEventArgs), new[] { "Windows.ActorAdministration.frmCustomer" } },
+            // A journal line's deviation report (007's journal; the caller reads Saved and the deviation's GUID and text back).
+            { typeof(OpenDeviationEventArgs), new[] { "View.DeviationView", "ViewModel.DeviationViewModel" } },
             { typeof(OpenDeviationStatisticsEventArgs), new[] { "View.DeviationStatisticsView", "ViewModel.DeviationStatisticsViewModel" } },
             { typeof(OpenDeviationsHistoryEventArgs), new[] { "View.DeviationsHistory", "ViewModel.DeviationsHistoryViewModel" } },
             { typeof(OpenDialogueEventArgs), new[] { "Windows.frmDialogue" } },
