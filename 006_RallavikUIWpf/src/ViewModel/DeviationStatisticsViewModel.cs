@@ -527,5 +527,31 @@ namespace Rallavik.UI.Wpf.ViewModel
         {
             get { return new RelayCommand(ExecutePrintTask); }
         }
+
+        private void ExecuteExcelTask()
+        {
+            SaveFileDialog saveDialog = new SaveFileDialog();
+            saveDialog.FileName = "result";
+            saveDialog.DefaultExt = ".xml";
+            saveDialog.Filter = "Excel XML|*.xml";
+            if (saveDialog.ShowDialog() == DialogResult.OK)
+            {
+                if (_selectedTab == 0)
+                {
+                    // The StreamWriter is made here and handed over, so ExcelHelper is responsible
+                    // for writing to it and closing it.
+                    ExcelHelper.ToExcel(Data.TotalDataTable, saveDialog.FileName, new StreamWriter(saveDialog.FileName));
+                }
+                else
+                {
+                    ExcelHelper.ToExcel(GetPatientDataTable(), saveDialog.FileName, new StreamWriter(saveDialog.FileName));
+                }
+            }
+        }
+
+        public ICommand ExcelTask
+        {
+            get { return new RelayCommand(ExecuteExcelTask); }
+        }
     }
 }
