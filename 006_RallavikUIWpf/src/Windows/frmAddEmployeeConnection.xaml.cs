@@ -8,7 +8,7 @@ using System.Data;
 using Rallavik.UI.Wpf.Properties;
 using OPUS.UI.General.Properties;
 using OPUS.Global;
-using OPUS.Translation;
+// stands nowhere: using OPUS.Translation; (nothing here uses it)
 using OPUS.Data.Main;
 
 namespace Rallavik.UI.Wpf.Windows
