@@ -1082,5 +1082,21 @@ namespace OPUS.BusinessLogic.Entities
             }
         }
         #endregion
+
+        /// <summary>
+        /// Returns null for any routing type other than INTERNAL or EXTERNAL.
+        /// </summary>
+        public string ToKITHXml(MessageHeaderInfo header, DialogueFormModesEnum mode)
+        {
+            switch (this.MessageRoutingType)
+            {
+                case MessageRoutingTypeEnum.INTERNAL:
+                    return KITHXmlHelper.KITHXmlDialogueInternal(this, header, mode);
+                case MessageRoutingTypeEnum.EXTERNAL:
+                    return KITHXmlHelper.KITHXmlDialogueExternal(this, header, mode);
+                default:
+                    return null;
+            }
+        }
     }
 }
