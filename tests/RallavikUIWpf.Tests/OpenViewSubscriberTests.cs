@@ -58,6 +58,7 @@ namespace Rallavik.UI.Wpf.Tests
                 { typeof(OpenSelectHomeAndSectionEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmSelectHomeAndSection" } },
                 { typeof(OpenSmsStatusEventArgs), new[] { "Rallavik.UI.Wpf.View.SmsStatusView" } },
                 { typeof(OpenPediatricResponsibilityEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmPediatricResponsibility" } },
+                { typeof(OpenDialogueEventArgs), new[] { "Rallavik.UI.Wpf.Windows.frmDialogue" } },
                 // windows with their view models
                 { typeof(OpenDeviationStatisticsEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationStatisticsView", "Rallavik.UI.Wpf.ViewModel.DeviationStatisticsViewModel" } },
                 { typeof(OpenDeviationsHistoryEventArgs), new[] { "Rallavik.UI.Wpf.View.DeviationsHistory", "Rallavik.UI.Wpf.ViewModel.DeviationsHistoryViewModel" } },

@@ -76,7 +76,7 @@ namespace Rallavik.UI.Wpf.Reports
             // between the same two description fields through their DataField expression.
             switch (dialogue.MessageType)
             {
-                case OPUS.BusinessLogic.Enums.ExternalMessageTypesEnum.DIALOGUE_INQUIRY:
+                case OPUS.BusinessLogic.Enums.ExternalMessageTypesEnum.DIALOGUE_QUESTION:
                     this.txtDialolgueTypeDesc.Text = dialogue.TypeForespDN;
                     this.txtDetailMainContent.Text = dialogue.Sporsmal;
                     break;

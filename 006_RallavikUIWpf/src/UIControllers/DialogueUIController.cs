@@ -11,6 +11,7 @@ using OPUS.UI.Main.Helper;
 //using Rallavik.UI.Wpf.Controls; (stands nowhere; nothing in this file uses it)
 using Rallavik.UI.Wpf.Windows;
 using Rallavik.UI.Wpf.Properties;
+using OPUS.BusinessLogic;
 using OPUS.BusinessLogic.Const;
 using OPUS.BusinessLogic.Controllers;
 //using OPUS.BusinessLogic.Elements.DataBlock; (stands nowhere; nothing in this file uses it)
@@ -116,10 +117,10 @@ namespace Rallavik.UI.Wpf.UIControllers
                     _parentRemittanceResponse = OPUS.BusinessLogic.Facade.RemittanceResponse.GetRemittanceResponse(refToParentGUID);
                     break;
 
-                case ExternalMessageTypesEnum.DialogueQuestion:
-                case ExternalMessageTypesEnum.DialogueResponse:
-                case ExternalMessageTypesEnum.DialogueUpdate:
-                case ExternalMessageTypesEnum.DialogueNote:
+                case ExternalMessageTypesEnum.DIALOGUE_QUESTION:
+                case ExternalMessageTypesEnum.DIALOGUE_RESPONSE:
+                case ExternalMessageTypesEnum.DIALOGUE_UPDATE:
+                case ExternalMessageTypesEnum.DIALOGUE_NOTE:
                     _parentDialogue = OPUS.BusinessLogic.Facade.Dialogue.GetDialogue(refToParentGUID);
                     // The parent's stored XML is expanded into its fields before any of them are
                     // copied or shown.
@@ -199,7 +200,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                     // History is shown except for a saved draft that is itself a question, because
                     // such a draft starts a thread with no earlier messages.
                     if (_mode != DialogueFormModesEnum.SavedDialogue ||
-                        _parentDialogue.MessageType != ExternalMessageTypesEnum.DialogueQuestion)
+                        _parentDialogue.MessageType != ExternalMessageTypesEnum.DIALOGUE_QUESTION)
                     {
                         _gui.ctrlDialogueHistory.Bind(_parentDialogue);
                     }
@@ -367,15 +368,15 @@ namespace Rallavik.UI.Wpf.UIControllers
 
                         switch (messageType)
                         {
-                            case ExternalMessageTypesEnum.DialogueNote:
+                            case ExternalMessageTypesEnum.DIALOGUE_NOTE:
                                 Dialogue = CreateDialogueNote();
                                 break;
 
-                            case ExternalMessageTypesEnum.DialogueQuestion:
+                            case ExternalMessageTypesEnum.DIALOGUE_QUESTION:
                                 Dialogue = CreateDialogQuestion();
                                 break;
 
-                            case ExternalMessageTypesEnum.DialogueResponse:
+                            case ExternalMessageTypesEnum.DIALOGUE_RESPONSE:
                                 Dialogue = CreateDialogueResponse();
                                 break;
                         }
@@ -698,7 +699,7 @@ namespace Rallavik.UI.Wpf.UIControllers
             RemittanceResponse remittanceResponse = null;
             Remittance remittance = null;
             Dialogue parentDialogue = null;
-            var parentMessageType = ExternalMessageTypesEnum.INVALID;
+            var parentMessageType = ExternalMessageTypesEnum.Unknown;
 
             if (dialogue == null)
             {
@@ -724,7 +725,7 @@ namespace Rallavik.UI.Wpf.UIControllers
 
             dialogue.MessageType = messageType;
 
-            if (messageType == ExternalMessageTypesEnum.DialogueUpdate)
+            if (messageType == ExternalMessageTypesEnum.DIALOGUE_UPDATE)
             {
                 switch (parentMessageType)
                 {
@@ -754,8 +755,8 @@ namespace Rallavik.UI.Wpf.UIControllers
                         dialogue.RemittanceResponseExternalMessageId = remittance.ExternalMessageId;
                         break;
 
-                    case ExternalMessageTypesEnum.DialogueQuestion:
-                    case ExternalMessageTypesEnum.DialogueResponse:
+                    case ExternalMessageTypesEnum.DIALOGUE_QUESTION:
+                    case ExternalMessageTypesEnum.DIALOGUE_RESPONSE:
 
                         parentDialogue =
                             OPUS.BusinessLogic.Facade.Dialogue.GetDialogue(dialogue.RefToParentGUID.Value);
@@ -771,7 +772,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                         break;
                 }
             }
-            else if (messageType == ExternalMessageTypesEnum.DialogueResponse)
+            else if (messageType == ExternalMessageTypesEnum.DIALOGUE_RESPONSE)
             {
                 // A response takes its parent and conversation references from _originalDialogue,
                 // so that field must be set before InitDialogue is called with DialogueResponse,
@@ -797,7 +798,7 @@ namespace Rallavik.UI.Wpf.UIControllers
 
             switch (messageType)
             {
-                case ExternalMessageTypesEnum.DialogueResponse:
+                case ExternalMessageTypesEnum.DIALOGUE_RESPONSE:
 
                     dialogue.ReceiverInstName = _originalDialogue.Sender.InstName;
                     dialogue.ReceiverInstNumber = _originalDialogue.Sender.InstOrgNo;
@@ -809,7 +810,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                     dialogue.ReceiverPostalCode = _originalDialogue.Sender.InstPostalCode;
                     break;
 
-                case ExternalMessageTypesEnum.DialogueUpdate:
+                case ExternalMessageTypesEnum.DIALOGUE_UPDATE:
 
                     switch (parentMessageType)
                     {
@@ -818,7 +819,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                             // For an outgoing remittance response the update goes to the original
                             // receiver. Otherwise it goes back to the referring institution and
                             // treater.
-                            if (remittanceResponse.MessageDirection == MessageDirectionEnum.Outgoing)
+                            if (remittanceResponse.MessageDirection == MessageDirectionEnum.O)
                             {
                                 dialogue.ReceiverInstName = remittanceResponse.RemittanceInfo.ReciverInstName;
                                 dialogue.ReceiverInstNumber = remittanceResponse.RemittanceInfo.ReciverInstNumber;
@@ -849,7 +850,7 @@ namespace Rallavik.UI.Wpf.UIControllers
 
                             break;
 
-                        case ExternalMessageTypesEnum.DialogueQuestion:
+                        case ExternalMessageTypesEnum.DIALOGUE_QUESTION:
 
                             dialogue.ReceiverInstName = parentDialogue.ReceiverInstName;
                             dialogue.ReceiverInstNumber = parentDialogue.ReceiverInstNumber;
@@ -860,7 +861,7 @@ namespace Rallavik.UI.Wpf.UIControllers
 
                             break;
 
-                        case ExternalMessageTypesEnum.DialogueResponse:
+                        case ExternalMessageTypesEnum.DIALOGUE_RESPONSE:
 
                             dialogue.ReceiverInstName = parentDialogue.Sender.InstName;
                             dialogue.ReceiverInstNumber = parentDialogue.Sender.InstOrgNo;
@@ -876,7 +877,7 @@ namespace Rallavik.UI.Wpf.UIControllers
             }
 
 
-            if (messageType == ExternalMessageTypesEnum.DialogueUpdate)
+            if (messageType == ExternalMessageTypesEnum.DIALOGUE_UPDATE)
             {
                 if (parentMessageType == ExternalMessageTypesEnum.RemittanceResponse)
                 {
@@ -890,7 +891,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                     dialogue.PatientIdent = remittanceResponse.RemittanceInfo.PatientSSN;
                 }
             }
-            else if (messageType == ExternalMessageTypesEnum.DialogueResponse)
+            else if (messageType == ExternalMessageTypesEnum.DIALOGUE_RESPONSE)
             {
                 dialogue.PatientBirthDate = _originalDialogue.PatientBirthDate;
                 dialogue.PatientFirstName = _originalDialogue.PatientFirstName;
@@ -914,8 +915,8 @@ namespace Rallavik.UI.Wpf.UIControllers
             }
 
 
-            if ((messageType == ExternalMessageTypesEnum.DialogueUpdate ||
-                 messageType == ExternalMessageTypesEnum.DialogueResponse))
+            if ((messageType == ExternalMessageTypesEnum.DIALOGUE_UPDATE ||
+                 messageType == ExternalMessageTypesEnum.DIALOGUE_RESPONSE))
             {
                 dialogue.MessageOriginalRecipients = new ObservableCollection<MessageRecipients>();
 
@@ -934,8 +935,8 @@ namespace Rallavik.UI.Wpf.UIControllers
                     rec.PersonName = dialogue.ReceiverTreaterName;
                     rec.PersonTypeId = dialogue.ReceiverTreaterTypeId;
 
-                    if (messageType == ExternalMessageTypesEnum.DialogueUpdate ||
-                        messageType == ExternalMessageTypesEnum.DialogueResponse)
+                    if (messageType == ExternalMessageTypesEnum.DIALOGUE_UPDATE ||
+                        messageType == ExternalMessageTypesEnum.DIALOGUE_RESPONSE)
                     {
                         if (remittanceResponse != null)
                         {
@@ -969,8 +970,8 @@ namespace Rallavik.UI.Wpf.UIControllers
                 else if (dialogue.ReceiverDepartmentActorId != null || dialogue.ReceiverDepartmentHerId != null)
                 {
 
-                    if (messageType == ExternalMessageTypesEnum.DialogueUpdate ||
-                        messageType == ExternalMessageTypesEnum.DialogueResponse)
+                    if (messageType == ExternalMessageTypesEnum.DIALOGUE_UPDATE ||
+                        messageType == ExternalMessageTypesEnum.DIALOGUE_RESPONSE)
                     {
                         rec.DepartmentName = dialogue.ReceiverDepartmentName;
                         rec.DepartmentTypeId = dialogue.ReceiverDepartmentTypeId;
@@ -993,7 +994,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                 dialogue.MessageOriginalRecipients.Add(rec);
             }
 
-            if (messageType == ExternalMessageTypesEnum.DialogueResponse)
+            if (messageType == ExternalMessageTypesEnum.DIALOGUE_RESPONSE)
             {
                 dialogue.TypeForesp = _originalDialogue.TypeForesp;
                 dialogue.TemaKodet = _originalDialogue.TemaKodet;
@@ -1007,12 +1008,12 @@ namespace Rallavik.UI.Wpf.UIControllers
         {
             _gui.cboDialogueRequestTypes.ItemsSource = OPUS.BusinessLogic.Facade.Dialogue.GetDialogueRequestTypes();
             _gui.cboPurpose.ItemsSource = OPUS.BusinessLogic.Facade.Dialogue.GetDialoguePurposeTypes();
-            if (messageType == ExternalMessageTypesEnum.DialogueResponse)
+            if (messageType == ExternalMessageTypesEnum.DIALOGUE_RESPONSE)
             {
                 _gui.cboNoteTypes.ItemsSource = OPUS.BusinessLogic.Facade.Dialogue.GetNoteTypesForResponse();
             }
-            else if (messageType == ExternalMessageTypesEnum.DialogueNote 
-                || messageType == ExternalMessageTypesEnum.DialogueUpdate)
+            else if (messageType == ExternalMessageTypesEnum.DIALOGUE_NOTE 
+                || messageType == ExternalMessageTypesEnum.DIALOGUE_UPDATE)
             {
                 _gui.cboNoteTypes.ItemsSource = OPUS.BusinessLogic.Facade.Dialogue.GetNoteTypesForNote();
             }
@@ -1100,8 +1101,8 @@ namespace Rallavik.UI.Wpf.UIControllers
             // Spesifikk validering
             switch (type)
             {
-                case ExternalMessageTypesEnum.DialogueResponse:
-                case ExternalMessageTypesEnum.DialogueNote:
+                case ExternalMessageTypesEnum.DIALOGUE_RESPONSE:
+                case ExternalMessageTypesEnum.DIALOGUE_NOTE:
                     // Responses and notes both need a note type; questions need a request type.
                     if (_gui.cboNoteTypes.SelectedValue == null)
                     {
@@ -1110,7 +1111,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                     }
                     break;
 
-                case ExternalMessageTypesEnum.DialogueQuestion:
+                case ExternalMessageTypesEnum.DIALOGUE_QUESTION:
                     if (_gui.cboDialogueRequestTypes.SelectedValue == null)
                     {
                         result = false;
@@ -1142,26 +1143,26 @@ namespace Rallavik.UI.Wpf.UIControllers
 
             switch (type)
             {
-                case ExternalMessageTypesEnum.DialogueNote:
+                case ExternalMessageTypesEnum.DIALOGUE_NOTE:
                     _gui.ctrlDialogueNote.Visibility = Visibility.Visible;
                     _gui.gridNote.Visibility = Visibility.Visible;
                     _gui.cboNoteTypes.IsEnabled = true;
                     break;
 
-                case ExternalMessageTypesEnum.DialogueQuestion:
+                case ExternalMessageTypesEnum.DIALOGUE_QUESTION:
                     _gui.ctrlDialogueQuestion.Visibility = Visibility.Visible;
                     _gui.ctrlDialogueHistory.Visibility = Visibility.Visible;
                     _gui.gridRequest.Visibility = Visibility.Visible;
                     break;
 
-                case ExternalMessageTypesEnum.DialogueResponse:
+                case ExternalMessageTypesEnum.DIALOGUE_RESPONSE:
                     _gui.ctrlDialogueResponse.Visibility = Visibility.Visible;
                     _gui.ctrlDialogueHistory.Visibility = Visibility.Visible;
                     _gui.gridNote.Visibility = Visibility.Visible;
                     _gui.cboDialogueType.IsReadOnly = true;
                     break;
 
-                case ExternalMessageTypesEnum.DialogueUpdate:
+                case ExternalMessageTypesEnum.DIALOGUE_UPDATE:
                     _gui.ctrlDialogueUpdate.Visibility = Visibility.Visible;
                     break;
             }
@@ -1172,7 +1173,7 @@ namespace Rallavik.UI.Wpf.UIControllers
         #region Create DialogueEntities
         private Dialogue CreateDialogueNote()
         {
-            Dialogue.MessageType = ExternalMessageTypesEnum.DialogueNote;
+            Dialogue.MessageType = ExternalMessageTypesEnum.DIALOGUE_NOTE;
             Dialogue = _gui.ctrlDialogueNote.GetDialogueNote(Dialogue);
             
             Dialogue = InitDialogueReceivers(Dialogue);
@@ -1182,7 +1183,7 @@ namespace Rallavik.UI.Wpf.UIControllers
 
         private Dialogue CreateDialogQuestion()
         {
-            Dialogue.MessageType = ExternalMessageTypesEnum.DialogueQuestion;
+            Dialogue.MessageType = ExternalMessageTypesEnum.DIALOGUE_QUESTION;
 
             Dialogue = _gui.ctrlDialogueQuestion.GetDialogueQuestion(Dialogue);
             Dialogue = InitDialogueReceivers(Dialogue);
@@ -1192,7 +1193,7 @@ namespace Rallavik.UI.Wpf.UIControllers
 
         private Dialogue CreateDialogueResponse()
         {
-            Dialogue.MessageType = ExternalMessageTypesEnum.DialogueResponse;
+            Dialogue.MessageType = ExternalMessageTypesEnum.DIALOGUE_RESPONSE;
             Dialogue = _gui.ctrlDialogueResponse.GetDialogueResponse(Dialogue);
 
             return Dialogue;
@@ -1304,7 +1305,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                 // Norwegian Helsfo requirement.
                 if (_opusCountry == OpusCountry.Norway)
                 {
-                    if (msgType == ExternalMessageTypesEnum.DialogueQuestion)
+                    if (msgType == ExternalMessageTypesEnum.DIALOGUE_QUESTION)
                     {
                         // In Norway questions are locked to request type 5. That is the value
                         // cboDialogueQuestionTypes_SelectionChanged checks to show the purpose
@@ -1312,7 +1313,7 @@ namespace Rallavik.UI.Wpf.UIControllers
                         _gui.cboDialogueRequestTypes.SelectedValue = 5;
                         _gui.cboDialogueRequestTypes.IsEnabled = false;
                     }
-                    else if (msgType == ExternalMessageTypesEnum.DialogueResponse)
+                    else if (msgType == ExternalMessageTypesEnum.DIALOGUE_RESPONSE)
                     {
                         _gui.cboNoteTypes.IsEnabled = false;
                         _gui.cboDialogueType.IsEnabled = false;
@@ -1404,10 +1405,10 @@ namespace Rallavik.UI.Wpf.UIControllers
                     ExternalMessage.ConvertBase64ToXml(_parentRemittanceResponse.MessageBase64);
                     break;
 
-                case ExternalMessageTypesEnum.DialogueQuestion:
-                case ExternalMessageTypesEnum.DialogueResponse:
-                case ExternalMessageTypesEnum.DialogueUpdate:
-                case ExternalMessageTypesEnum.DialogueNote:
+                case ExternalMessageTypesEnum.DIALOGUE_QUESTION:
+                case ExternalMessageTypesEnum.DIALOGUE_RESPONSE:
+                case ExternalMessageTypesEnum.DIALOGUE_UPDATE:
+                case ExternalMessageTypesEnum.DIALOGUE_NOTE:
                     _parentDialogue = OPUS.BusinessLogic.Facade.Dialogue.GetDialogue(refToParentGUID);
                     _parentDialogue.ConvertBase64ToXml();
                     break;
@@ -1518,7 +1519,7 @@ namespace Rallavik.UI.Wpf.UIControllers
             
             // This assumes a type is selected, because int.Parse on a null SelectedValue throws.
             // OnLoaded selects "1" for new dialogues.
-            if (_gui.GetMessageTypeByInt(int.Parse(_gui.cboDialogueType.SelectedValue.ToString())) == ExternalMessageTypesEnum.DialogueQuestion
+            if (_gui.GetMessageTypeByInt(int.Parse(_gui.cboDialogueType.SelectedValue.ToString())) == ExternalMessageTypesEnum.DIALOGUE_QUESTION
                  && _gui.cboDialogueRequestTypes.SelectedIndex == -1)
             {
                 UserMessage.ShowInformation(Resources.frmDialogue_MissingRequestType);
@@ -1536,15 +1537,15 @@ namespace Rallavik.UI.Wpf.UIControllers
 
                 switch (messageType)
                 {
-                    case ExternalMessageTypesEnum.DialogueNote:
+                    case ExternalMessageTypesEnum.DIALOGUE_NOTE:
                         Dialogue = CreateDialogueNote();
                         break;
 
-                    case ExternalMessageTypesEnum.DialogueQuestion:
+                    case ExternalMessageTypesEnum.DIALOGUE_QUESTION:
                         Dialogue = CreateDialogQuestion();
                         break;
 
-                    case ExternalMessageTypesEnum.DialogueResponse:
+                    case ExternalMessageTypesEnum.DIALOGUE_RESPONSE:
                         Dialogue = CreateDialogueResponse();
                         break;
                 }
@@ -1646,7 +1647,7 @@ namespace Rallavik.UI.Wpf.UIControllers
 
         public void OnLoaded()
         {
-            if (Dialogue.DialogueStatus == DialogueStatusEnum.New && _gui.cboDialogueType.SelectedValue == null)
+            if (Dialogue.DialogueStatus == DialogueStatusEnum.NOT_SET && _gui.cboDialogueType.SelectedValue == null)
             {
                 // A new dialogue with no chosen type defaults to code "1", the question type.
                 _gui.cboDialogueType.SelectedValue = "1";

@@ -140,7 +140,7 @@ namespace Rallavik.UI.Wpf.Windows
             var sfmValueInQuestion = "";
             var messageType = ((ExternalMessage)_dc.Dialogue).MessageType;
 
-            if (messageType == ExternalMessageTypesEnum.DialogueQuestion ||  messageType == ExternalMessageTypesEnum.QuestionRegardingPrescription)
+            if (messageType == ExternalMessageTypesEnum.DIALOGUE_QUESTION ||  messageType == ExternalMessageTypesEnum.QuestionRegardingPrescription)
             {
                 if (!string.IsNullOrEmpty(_dc.Dialogue.MainContent))
                 {
@@ -224,7 +224,7 @@ namespace Rallavik.UI.Wpf.Windows
             var contentFromFmInQuestion = "";
             var messageType = ((ExternalMessage)_dc.Dialogue).MessageType;
 
-            if (messageType == ExternalMessageTypesEnum.DialogueQuestion ||  messageType == ExternalMessageTypesEnum.QuestionRegardingPrescription)
+            if (messageType == ExternalMessageTypesEnum.DIALOGUE_QUESTION ||  messageType == ExternalMessageTypesEnum.QuestionRegardingPrescription)
             {
                 // MainContent is passed on as is, with no empty check, so a null body goes to
                 // HasDifferenceInFMText. The SFM path turns null or empty into "".
@@ -313,15 +313,15 @@ namespace Rallavik.UI.Wpf.Windows
         /// </summary>
         public ExternalMessageTypesEnum GetMessageTypeByInt(int i) //Short MessageType
         {
-            var type = ExternalMessageTypesEnum.DialogueQuestion;
+            var type = ExternalMessageTypesEnum.DIALOGUE_QUESTION;
 
             switch (i)
             {
-                case 1: type = ExternalMessageTypesEnum.DialogueQuestion; break;
-                case 5: type = ExternalMessageTypesEnum.DialogueUpdate; break;
+                case 1: type = ExternalMessageTypesEnum.DIALOGUE_QUESTION; break;
+                case 5: type = ExternalMessageTypesEnum.DIALOGUE_UPDATE; break;
                 case 3: type = ExternalMessageTypesEnum.PrescriptionChange; break;
                 case 4: type = ExternalMessageTypesEnum.QuestionRegardingPrescription; break;
-                case 0: type = ExternalMessageTypesEnum.DialogueNote; break;
+                case 0: type = ExternalMessageTypesEnum.DIALOGUE_NOTE; break;
             }
             return type;
         }

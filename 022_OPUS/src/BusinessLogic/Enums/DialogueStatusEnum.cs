@@ -6,6 +6,8 @@ namespace OPUS.BusinessLogic.Enums
         NOT_SET = 0,
         UNREAD = 1,
         READ = 2,
-        ANSWERD = 3
+        ANSWERD = 3,
+        // A dialogue saved as a draft (006's DialogueUIController); stored by name, the next free value
+        Editing = 4
     }
 }

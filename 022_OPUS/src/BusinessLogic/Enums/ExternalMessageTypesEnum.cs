@@ -49,6 +49,10 @@ namespace OPUS.BusinessLogic.Enums
         TreatmentRequestDeclined = 41,
         TreatmentAccountRequest = 42,   // treatment account sent from the program
         TreatmentRequest = 43,          // referral sent from the program
-        TreatmentObjective = 44         // discharge report sent from the program
+        TreatmentObjective = 44,        // discharge report sent from the program
+        // The dialogue types 006's frmDialogue offers beside question, update and note (a prescription change, a question
+        // about a prescription); stored by name, the next free values
+        PrescriptionChange = 45,
+        QuestionRegardingPrescription = 46
     }
 }
