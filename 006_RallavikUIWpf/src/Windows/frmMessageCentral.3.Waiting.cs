@@ -1,4 +1,4 @@
-// Members of frmMessageCentral.3 moved unchanged: they call the message list's loader (Refresh, PreviewItem, SetPreviewItems, the grids) that stands in no piece, and enum members/controller methods of another version (ExternalMessageTypesEnum.DialogueSend..., RemittanceStatusEnum, ESchedulerController.GetTimeBooking...).
+// Members of frmMessageCentral.3 moved unchanged: they call PreviewItem/SetPreviewItems (of another version's .4), the audit and patient helpers AuditRemittanceChangeStatus, GetPatientIdFromRemittanceInfo, SaveReceivedDialogueToJournal, CheckDialogueBelongToEmployee, and enum members/controller methods of another version (ExternalMessageTypesEnum.DialogueSend..., RemittanceStatusEnum, ESchedulerController.GetTimeBooking...), which stand nowhere; the list loader Refresh is written (frmMessageCentral.Written.cs).
 using System;
 using System.Collections.Generic;
 using System.Data;
