@@ -304,7 +304,7 @@ namespace OPUS.UI.Main
             // Item 0 is "<Auto>"; SetNorwegianHealthGroup selects it by value 0 as its reset and
             // fallback.
             lstHealthGroup.Add(new CboItemOpus(0, "<Auto>"));
-            lstHealthGroup.Add(new CboItemOpus((int)eHealthGroupSelectReg.B1, "B"));
+            lstHealthGroup.Add(new CboItemOpus((int)eHealthGroupSelectReg.B, "B"));
             lstHealthGroup.Add(new CboItemOpus((int)eHealthGroupSelectReg.C1, "C1"));
             lstHealthGroup.Add(new CboItemOpus((int)eHealthGroupSelectReg.C2, "C2"));
             // The Norway public sector gets C3 and E1 to E9 in place of a single E, followed by
@@ -393,7 +393,7 @@ namespace OPUS.UI.Main
                         switch (dr["HealthGroup"].ToString())
                         {
                             case "B":
-                                fHealthGroup = eHealthGroupSelectReg.B1;
+                                fHealthGroup = eHealthGroupSelectReg.B;
                                 break;
                             case "C1":
                                 fHealthGroup = eHealthGroupSelectReg.C1;
@@ -501,7 +501,7 @@ namespace OPUS.UI.Main
                                 case "B":
                                 case "B1":
                                 case "B2":
-                                    cboHealthGroup.SelectedValue = (int)eHealthGroupSelectReg.B1;
+                                    cboHealthGroup.SelectedValue = (int)eHealthGroupSelectReg.B;
                                     break;
                                 case "C1":
                                     cboHealthGroup.SelectedValue = (int)eHealthGroupSelectReg.C1;

@@ -53,6 +53,7 @@ namespace OPUS.Main
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;
             _objGlobal.DelOpenAddEmployeeWindow = OpusGlobal_OpenAddEmployeeWindow;
             _objGlobal.DelOpenCustomerSearch = OpusGlobal_OpenSearch;
+            _objGlobal.DelOpenCustomerHistory = OpusGlobal_OpenCustomerHistory;
             _objGlobal.DelOpenSendSMS = OpusGlobal_OpenSMS;
             _objGlobal.DelOpenSEFKPatient = OpusGlobal_OpenSEFKPatient;
             _objGlobal.DelOpenSePaymentSpecificationByID = OpusGlobal_OpenSEPaymentSpecification;

@@ -282,7 +282,10 @@ namespace OPUS.Main
         Care = 16,
         Vokenbarnehage = 17,
         // 056's archive list shows its "D-letter" menu in this type; no value in the first commit: new, the next unused number.
-        AccountingProgram = 18
+        AccountingProgram = 18,
+        // 032's frmCustomerHistory shows the school field in Denmark only in this type (the school dental install); no value in the
+        // first commit: new, the next unused number.
+        Schools = 19
     }
 
     [Serializable]
