@@ -2,7 +2,7 @@ using System;
 using DataDynamics.ActiveReports;
 using DataDynamics.ActiveReports.Document;
 using OPUS.Data.Main;
-using OPUS.UI.Main.Forms;
+// stands nowhere: using OPUS.UI.Main.Forms; (nothing here uses it)
 using OPUS.General;
 using System.Data;
 namespace OPUS.UI.Main.Reports
