@@ -1353,7 +1353,7 @@ namespace OPUS.UI.Main
                 int? employeeID;
 
                 treatmentListSelection = OPUS.Data.Main.TreatmentListSelection.All;
-                treatmentListView = OPUS.Data.Main.TreatmentListView.All;
+                treatmentListView = OPUS.Data.Main.TreatmentListView.AccessibleFor;
                 enterpriseID = default(int?);
                 businessID = default(int?);
                 employeeID = default(int?);
@@ -1500,9 +1500,8 @@ namespace OPUS.UI.Main
                 switch (ownedBySelection)
                 {
                     case OPUS.Data.Main.TreatmentListSelection.All:
-                    // All and Unrelated both mean that the list is owned by everyone, stored as
+                    // No owner (Unrelated in another version) is All: the list is owned by everyone, stored as
                     // three nulls.
-                    case OPUS.Data.Main.TreatmentListSelection.Unrelated:
                         dataRowView["Enterprise_ID"] = DBNull.Value;
                         dataRowView["Business_ID"] = DBNull.Value;
                         dataRowView["Employee_ID"] = DBNull.Value;
@@ -1568,7 +1567,7 @@ namespace OPUS.UI.Main
         }
         /// <summary>
         /// This reads the chosen actor level from an actor control. Enterprise takes precedence
-        /// over business, and business over employee. If none is checked, the result is Unrelated
+        /// over business, and business over employee. If none is checked, the result is All (no owner)
         /// with all IDs null. An empty combo value (DBNull) becomes null. Exceptions are only
         /// traced, which leaves the values as they were at the point of failure.
         /// </summary>
@@ -1603,7 +1602,7 @@ namespace OPUS.UI.Main
                 }
                 else
                 {
-                    treatmentListSelection = OPUS.Data.Main.TreatmentListSelection.Unrelated;
+                    treatmentListSelection = OPUS.Data.Main.TreatmentListSelection.All;
                     enterpriseID = default(int?);
                     businessID = default(int?);
                     employeeID = default(int?);
@@ -1806,7 +1805,7 @@ namespace OPUS.UI.Main
                 ctrlInternalActor_OwnedBy.cboEmployee.Visible = false;
 
                 // Choosing "All" stores a list owned by everyone.
-                if ((!_updatingData) && (SetOwnedBy(OPUS.Data.Main.TreatmentListSelection.Unrelated)))
+                if ((!_updatingData) && (SetOwnedBy(OPUS.Data.Main.TreatmentListSelection.All)))
                 {
                     SetModified(true);
                 }

@@ -1089,6 +1089,7 @@ namespace OPUS.Main
             this.mnuTreatmentList.Name = "mnuTreatmentList";
             this.mnuTreatmentList.Size = new Size(239, 22);
             this.mnuTreatmentList.Text = "Treatment list";
+            this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
             //
             // mnuHourlyRates
             //

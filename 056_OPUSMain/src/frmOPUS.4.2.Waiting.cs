@@ -103,19 +103,6 @@ namespace OPUS.Main
             new frmShowMessage().Show(e.OpusMessengerObject);
         }
 
-        // waits for: 'frmOPUS' does not contain a definition for 'OpenTreatmentList' and no accessible extension method 'OpenTreatmentList' accepting a first argument of type 'frmOPUS' could be found
-        private void mnuTreatmentList_Click(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.OpenTreatmentList();
-            }
-            catch (Exception exc)
-            {
-                HandleError(exc);
-            }
-        }
-
         // waits for: The name 'OpenDiscountGroups' does not exist in the current context
         private void mnuDiscountGroups_Click(object sender, EventArgs e)
         {

@@ -280,6 +280,17 @@ namespace OPUS.Main
         }
         #endregion
         #region mnuTreatmentList_Click
+        private void mnuTreatmentList_Click(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.OpenTreatmentList();
+            }
+            catch (Exception exc)
+            {
+                HandleError(exc);
+            }
+        }
         #endregion
         #endregion
 		#region Setup solo executed

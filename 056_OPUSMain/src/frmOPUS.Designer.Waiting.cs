@@ -176,8 +176,6 @@ namespace OPUS.Main
             this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
             // line 1104
             this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
-            // line 1147
-            this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
             // line 1184
             this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
             // line 1213

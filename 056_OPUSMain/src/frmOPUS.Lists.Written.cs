@@ -9,6 +9,16 @@ namespace OPUS.Main
 {
     public sealed partial class frmOPUS
     {
+        /// <summary>Options - All providers > Treatment list: 032's treatment lists (their owners and codes), as a dialog.</summary>
+        private void OpenTreatmentList()
+        {
+            this.Refresh();
+            using (var treatmentList = new frmTreatmentList())
+            {
+                treatmentList.ShowDialog(this);
+            }
+        }
+
         private void OpenPriceList(bool showDialog)
         {
             this.Refresh();

@@ -607,6 +607,9 @@ namespace OPUS.Main
         TreatmentCode = 592,
         TreatmentGroups = 593,
         TreatmentList = 594,
+        // 032's frmTreatmentList guards its advanced (owner and all-lists) choices with this entity of another version: the
+        // treatment-list screen's own entity, as 056 gates its menu item.
+        CP_ERecept_Prescriptions = TreatmentList,
         TreatmentMakro = 595,
         TreatmentMakroPriceListB = 596,
         TreatmentMakroPriceListD = 597,
