@@ -1116,6 +1116,7 @@ namespace OPUS.Main
             this.mnuTreatmentList.Name = "mnuTreatmentList";
             this.mnuTreatmentList.Size = new Size(239, 22);
             this.mnuTreatmentList.Text = "Treatment list";
+            this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
             //
             // mnuHourlyRates
             //
@@ -1255,6 +1256,7 @@ namespace OPUS.Main
             this.mnuLicense.Size = new Size(239, 22);
             this.mnuLicense.Text = "Import License";
             this.mnuLicense.Visible = false;
+            this.mnuLicense.Click += new System.EventHandler(this.mnuLicense_Click);
             //
             // mnuExternalServicesDatabase
             //
