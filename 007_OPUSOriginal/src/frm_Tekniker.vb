@@ -5,6 +5,15 @@ Partial Friend Class frm_Tekniker
 	Inherits OPUS.UI.General.frmBase
 
 #Region "Windows Form Designer generated code "
+	' The designer's Dispose (stood in no piece): disposing the form disposes its components, the order timer among them.
+	Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+		If Disposing Then
+			If Not components Is Nothing Then
+				components.Dispose()
+			End If
+		End If
+		MyBase.Dispose(Disposing)
+	End Sub
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Friend WithEvents cboProvet As OPUS.UI.General.OpusDateTimePicker
