@@ -149,6 +149,7 @@ namespace OPUS.UI.Scheduler
             this.cmdOK.TabIndex = 9;
             this.cmdOK.Text = "OK";
             this.cmdOK.UseVisualStyleBackColor = false;
+            this.cmdOK.Click += new System.EventHandler(this.cmdOK_Click);
             // 
             // cmdCancel
             // 

@@ -129,7 +129,9 @@ namespace OPUS.Main
         // 055's SchedulerUI sends nothing when the SMS test finds no usable service ("SMS service not defined or in
         // error state"): the test's failing answer.
         NotExist = Blocked,
-        Untestet = Blocked
+        Untestet = Blocked,
+        // 055's UIScheduler.BookRecallAsync writes the recall bookings' reminders when the SMS test passes: the active state.
+        SaveDestination = Active
     }
 
     /// <summary>

@@ -1,6 +1,8 @@
-// Left out: the recall search of another version (its time structures, namespace OPUS.ProdLogger...TimeStructures, with the
-// day's resource batches and patients, patient search strategies, referral validation and master-file services): none of it
-// stands in the first commit.
+// Competing copy of RecallSearchFreeBlockAsync, another version's (its time structures, namespace
+// OPUS.ProdLogger...TimeStructures, with the day's resource batches and patients, patient search strategies, referral
+// validation and master-file services, and recall columns Patient_ID/PreferredDate/Attempts this version's recall list
+// lacks): the one that builds is UIScheduler.Recall.Written.cs (the book's own recall search and booking,
+// BookRecallAsync). Left out of the build.
 // Moved unchanged from UIScheduler.10.cs; each member with its first error:
 //   public async Task<TimeSlots> RecallSearchFreeBlockAsync(ProgressBar progBar, Form parentFo  --  CS1729: 'TimeSlots' does not contain a constructor that takes 3 arguments
 using System;

@@ -1,5 +1,6 @@
-// Left out: the recall batch booking of another version (a progress bar field progBar, the SMS API that hands DataSMS
-// objects, TaskEx): nothing in this version calls it.
+// Competing copy of UIScheduler.2.cs BookRecallAsync (the same recall batch booking, step by step, with renamed locals;
+// its searches GetSearchBooking/GetSearchBookingForResourceforRecall and a progress bar field progBar stand nowhere):
+// BookRecallAsync builds and frmBookRecall's OK runs it (UIScheduler.Recall.Written.cs). Left out of the build.
 // Moved unchanged from UIScheduler.13.cs; each member with its first error:
 //   public async Task<TimeSlots> BookRecall(Form parentForm, DataView dvRecall, DateTime searc  --  CS0103: The name 'progBar' does not exist in the current context
 using System;
