@@ -289,5 +289,18 @@ namespace OPUS.UI.Scheduler
 
             base.Dispose(disposing);
         }
+
+        private void btnPublishToWeb_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                frmSchedulerPublishToWeb publishToWeb = new frmSchedulerPublishToWeb();
+                publishToWeb.ShowDialog();
+            }
+            catch(Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
 }

@@ -722,6 +722,7 @@ namespace OPUS.UI.Scheduler
             this.btnPublishToWeb.TabIndex = 139;
             this.btnPublishToWeb.Text = "Publish to web";
             this.btnPublishToWeb.UseVisualStyleBackColor = true;
+            this.btnPublishToWeb.Click += new System.EventHandler(this.btnPublishToWeb_Click);
             // 
             // chkScheduleBookings
             // 
