@@ -602,6 +602,11 @@ namespace OPUS.UI.Scheduler
             new PlannerNoteUI(this, plannerNoteID, plannerDate, plannerResource).DisplayDialog();
         }
 
+        public Form GetChildAllowanceReport()
+        {
+            return new frmChildAllowanceReport();
+        }
+
         public Form GetAppointmentStatistics()
         {
             return new frmAppointmentStatistics();

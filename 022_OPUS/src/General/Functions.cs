@@ -1344,6 +1344,12 @@ namespace OPUS.General
             // against today's date without time.
             return birthDate.AddYears(GetMaturityAge(country)) <= DateTime.Now.Date;
         }
+
+        // 055's frmChildAllowanceReport: adult on a given day (a booking's), as IsAdult is today.
+        public static bool IsAdult(DateTime birthDate, DateTime onDate, OpusCountry country)
+        {
+            return birthDate.AddYears(GetMaturityAge(country)) <= onDate.Date;
+        }
     }
 }
 #endregion
