@@ -10,6 +10,7 @@ Imports BL = OPUS.BusinessLogic
 Imports GalbemexLink = OPUS.GalbemexLink
 
 Partial Module JOURNAL1
+
     ''' <summary>
     ''' Returns True when the invoice was reversed, or when no invoice row exists and the user
     ''' confirms. Every early exit returns False.

@@ -10,6 +10,7 @@ Imports OPUS.Helfo
 Imports OPUS.Global
 
 Partial Module JOURNAL1
+
     Public Function RollBackTVR(ByVal lngJRID As Long, ByVal seClaimMessageID As Long, ByVal RID As Integer, ByVal insuranceSystem As Integer, ByVal SendReverseClaim As Boolean) As Boolean
 
         On Error GoTo ErrorHandler

@@ -7,6 +7,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General
 
 Partial Module JOURNAL1
+
     ''' <summary>
     ''' Refused when a row with code 2000, 2100, 2200 or 2300 shares a FaktID with a 22000 row whose
     ''' RefTBID is this entry. Also refused when a 2500 row with CodeX 1 or 3 on this entry's FaktID

@@ -7,6 +7,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports OPUS.UI.General
 
 Partial Module JOURNAL1
+
     ''' <summary>
     ''' Entries with code 2100, 2000 or 22000, a nonzero amount or an invoice ID are refused when
     ''' their ID is at or below HentSisteOvfID() and strStatus is not "P". They are also refused
@@ -46,5 +47,4 @@ Partial Module JOURNAL1
         End If
 
     End Function
-
 End Module

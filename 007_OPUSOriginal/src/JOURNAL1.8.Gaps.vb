@@ -3,6 +3,7 @@
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module JOURNAL1
+
     Public Sub DeletePartialInvoice(ByVal lngJRID As Integer, ByVal lngFaktID As Integer)
 
         On Error GoTo ErrorRutine

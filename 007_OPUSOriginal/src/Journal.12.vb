@@ -130,4 +130,251 @@ Partial Public Class Journal
         End If
     End Function
 
+
+    ''' <summary>
+    ''' True switches the grid to company view and False back to patient view. Most buttons below
+    ''' follow iJaNei_, so they show only in patient view.
+    ''' </summary>
+    Private Sub HideFieldsForCompany(ByRef bTemp As Boolean)
+        Dim iJaNei As Boolean = bTemp
+        Dim iJaNei_ As Boolean = Not bTemp
+        If bTemp Then
+            'Denne setter bredden på feltene og/eller om det er synlig.
+            If bUseJusterHori Then
+                ' The payment and insurance columns get zero width as well as being hidden, so
+                ' they take up no room in company view. JusterHori in the other branch lays the
+                ' columns out again.
+                Me.DV.Columns(JOURNAL1.SSCol.PaymentDivision).Width = 0
+                Me.DV.Columns(JOURNAL1.SSCol.PaymentDivision).Visible = False
+                Me.DV.Columns(JOURNAL1.SSCol.InsuranceRequest).Width = 0
+                Me.DV.Columns(JOURNAL1.SSCol.InsuranceRequest).Visible = False
+                Me.DV.Columns(JOURNAL1.SSCol.InsuranceClaim).Width = 0
+                Me.DV.Columns(JOURNAL1.SSCol.InsuranceClaim).Visible = False
+                Me.DV.Columns(JOURNAL1.SSCol.Insurance1).Width = 0
+                Me.DV.Columns(JOURNAL1.SSCol.Insurance1).Visible = False
+                Me.DV.Columns(JOURNAL1.SSCol.Insurance2).Width = 0
+                Me.DV.Columns(JOURNAL1.SSCol.Insurance2).Visible = False
+                Me.DV.Columns(JOURNAL1.SSCol.PatPayAmount).Width = 0
+                Me.DV.Columns(JOURNAL1.SSCol.PatPayAmount).Visible = False
+                Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+            End If
+            Me.SplitContainer1.Height = Me.ClientRectangle.Height - Me.SplitContainer1.Top - _pic_2.Height
+            Me.cmdStart(3).Visible = iJaNei
+
+            ' The company-view label text depends on both the contact type and the language. For
+            ' languages 0 and 4 the label is hidden, and other languages get resource 4081
+            ' instead.
+            If (objPas.ContactType = -32000) Then
+                If (OpusLang = 0) Or (OpusLang = 4) Then
+                    Me.lblPatAvg.Visible = iJaNei_
+                    Me.lblPatAvgSum.Visible = iJaNei_
+                Else
+                    Me.lblPatAvg.Text = LoadResString(4081)
+                End If
+            Else
+                Me.lblPatAvg.Visible = iJaNei_
+                Me.lblPatAvgSum.Visible = iJaNei_
+            End If
+            'Sett knappene på venstre side
+            SettKnapper(6)
+        Else
+            If bUseJusterHori Then
+                JusterHori()
+                Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+            End If
+            Select Case OpusLang
+                Case 0
+                    Me.lblPatAvg.Text = "Pasient"
+                Case 4
+                    Me.lblPatAvg.Text = "Sjúkl."
+                Case Else
+                    Me.lblPatAvg.Text = LoadResString(3978) 'Pasient
+            End Select
+            Me.lblPatAvg.Visible = True
+            Me.lblPatAvgSum.Visible = True
+            'Sett knappene på venstre side
+            If iVenstreKnapp = 0 Or iVenstreKnapp = 6 Then
+                SettKnapper(5)
+            Else
+                SettKnapper(iVenstreKnapp)
+            End If
+        End If
+        Me.cmdStart(0).Visible = iJaNei_ 'Nytt :-)
+        Me.cmdStart(1).Visible = iJaNei_ 'Ny post
+        ' The imaging button shows only in patient view and only when Dimaxis or VisiQuick imaging
+        ' is on, or when the first X-ray link is link type 10.
+        Me.PicDxStart.Visible = iJaNei_ And (bDimaxisImaging OrElse bVisiQuickImaging OrElse modDigitalNorrador.GlbXRayLink(0).Name = modDigitalNorrador.XRayLinkName(10)) 'Dimaxis imaging?
+        If bVisiQuickImaging Then
+            Me.cmdStart(71).Visible = False
+            Me.cmdStart(72).Visible = False
+            Me.cmdStart(73).Visible = False
+            Me.cmdStart(74).Visible = False
+            Me.cmdStart(75).Visible = False
+        End If
+        ' If both the worker and the patient have KjOrt set, the flash button stays disabled in
+        ' either view.
+        If objWkr.KjOrt And objPas.KjOrt Then
+            flashButton.Enabled = False
+        Else
+            flashButton.Enabled = iJaNei_
+        End If
+
+        Me.StatusButton.Visible = iJaNei_
+        If OpusGlobal.Instance().App.MinorType = OPUS.Main.MinorApplicationType.Student_Dental Then Me.StudentButton.Visible = iJaNei_
+        Me.DentalSurgeonButton.Visible = iJaNei_
+
+        ' rydd opp i synligheten til knappene i midterste button bar
+        Dim bPsychologistMode As Boolean = objWkr.Psychologist
+        Me.FindingsButton.Visible = iJaNei_ And spesialistModus
+        Me.DiagnosisButton.Visible = iJaNei_
+        Me.TherapyButton.Visible = iJaNei_ And spesialistModus
+        Me.PlannedButton.Visible = iJaNei_
+        Me.CompletedButton.Visible = iJaNei_
+        ' The psychologist buttons show only for a psychologist worker, and even then only in
+        ' patient view.
+        Me.btnPsychologistDiagnose.Visible = If(bPsychologistMode, iJaNei_, False)
+        Me.btnPsychologistPlanned.Visible = If(bPsychologistMode, iJaNei_, False)
+        Me.btnPsychologistCompleted.Visible = If(bPsychologistMode, iJaNei_, False)
+        Me.AdminButton.Visible = iJaNei_
+        Me.mtFilterButton.Visible = iJaNei_
+        ' Permissions are checked only while the psychologist buttons are visible. In company view
+        ' their Enabled state is left as it was.
+        If bPsychologistMode AndAlso iJaNei_ Then
+            btnPsychologistDiagnose.Enabled = PermissionProvider.HasAccess(OpusGlobal.Instance().Permission, OPUS.Main.Entity.Patient_Psychology_Diagnosis, OPUS.Main.Permission.Execute)
+            btnPsychologistPlanned.Enabled = PermissionProvider.HasAccess(OpusGlobal.Instance().Permission, OPUS.Main.Entity.Patient_Psychology_Planned_Treatment, OPUS.Main.Permission.Execute)
+            btnPsychologistCompleted.Enabled = PermissionProvider.HasAccess(OpusGlobal.Instance().Permission, OPUS.Main.Entity.Patient_Psychology_Completed_Treatment, OPUS.Main.Permission.Execute)
+        End If
+        ' When switching to company view, every toggle is unchecked and the status marker is
+        ' cleared. This stops a filter staying active behind buttons that are now hidden.
+        If Not iJaNei_ Then
+            Me.StatusButton.Checked = False
+            If OpusGlobal.Instance().App.MinorType = OPUS.Main.MinorApplicationType.Student_Dental Then Me.StudentButton.Checked = False
+            ActivateDentalSurgeonMode(False)
+            Me.FindingsButton.Checked = False
+            Me.DiagnosisButton.Checked = False
+            Me.TherapyButton.Checked = False
+            Me.PlannedButton.Checked = False
+            Me.CompletedButton.Checked = False
+            Me.btnPsychologistDiagnose.Checked = False
+            Me.btnPsychologistPlanned.Checked = False
+            Me.btnPsychologistCompleted.Checked = False
+            Me.AdminButton.Checked = False
+            Me.mtFilterButton.Checked = False
+            ' &H8000000F is an OLE system-colour value, so the status control goes back to a
+            ' system colour instead of a fixed RGB.
+            Status1.MtBackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            Status1.MtTag = ""
+        End If
+        ' Filters are reset before ShowFilters runs, so ShowFilters decides the frame's visibility
+        ' from the cleared state.
+        ResetFilters() 'nullstiller filterene
+        ShowFilters(True) 'sjekker om filter frame skal være synlig eller ikke
+        'Viser navn på hvilken gruppe som er i visning
+        Me.gruppeVisning = ""
+        Me.cmdStart(6).Visible = iJaNei_ ' Filter
+        If iJaNei_ And GlbCtakt Then 'SMS-knapp
+            Me.cmdStart(8).Visible = True 'SMS-knapp
+        Else
+            Me.cmdStart(8).Visible = False 'SMS-knapp
+        End If
+        If iJaNei_ And GlbLanvivio Then 'Patienttjener
+            Me.cmdLANVIVIO.Visible = True
+            ' The patient-service button is placed 46 pixels to the right of the perio button.
+            Me.cmdLANVIVIO.Left = Me.cmdPerio.Left + 46
+        Else
+            Me.cmdLANVIVIO.Visible = False
+        End If
+        Me.divFilterButton.Enabled = iJaNei_ ' Avdeling
+        Me.cmdStart(9).Visible = iJaNei_ 'Utvid/reduser skjema
+        ' Button 10 is only hidden here, never shown. Its visibility in patient view is left to
+        ' other code.
+        If Not iJaNei_ Then 'hide send to norrador button
+            Me.cmdStart(10).Visible = False
+        End If
+        If bUseJusterHori Then colsButton.Enabled = iJaNei_
+        If bUseJusterHori Then cols2Button.Enabled = iJaNei_
+    End Sub
+
+    Private Function GetEPrescriptionsInUse() As List(Of Prescription)
+        Dim ePrescriptionController As New BusinessLogic.Controllers.EprescriptionController(New Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter())
+        Dim response As ReadProductsInUseResponse
+
+        Try
+            ' Prescriptions are read only for an FM user when the FM API is available. Every other
+            ' path, including an exception thrown by the calls below, returns Nothing.
+            If OpusGlobal.Instance().ActiveUser.IsFMUser AndAlso ePrescriptionController.IsFMApiAvailable() Then
+                Dim extUserPassword As String = New BusinessLogic.Controllers.ExternalUserController().GetEncryptedPassword(OpusGlobal.Instance().ActiveUser.UserID)
+                Dim patientDR As DataRow = OpusGlobal.Instance.ActiveCustomer.drActor
+                Dim extUser As String = OpusGlobal.Instance().ActiveUser.UserName
+                Dim fmOrg As FMOrganization = New Helper.EPrescriptionNorwayFMHelper().GetFMOrganization()
+                response = ePrescriptionController.ReadPrescriptionsInUse(patientDR, extUser, extUserPassword, fmOrg.HerId)
+                Select Case response.ReturnCode
+                    Case EprescriptionErrorCode.CodeOk
+                        Return response.Prescriptions
+                    ' A missing FM library is not shown to the user. The method just returns
+                    ' Nothing.
+                    Case EprescriptionErrorCode.FMLibNotFound
+                        'do nothing
+                    Case Else
+                        UserMessage.ShowError(BusinessLogic.Helpers.EprescriptionEnumToString.EprescriptionErrorCodeToString(response.ReturnCode, extUser))
+                End Select
+                Return Nothing
+            End If
+        Catch ex As Exception
+        End Try
+
+        Return Nothing
+    End Function
+
+    Private Sub ShowElectronicDialogue()
+        Dim recordId As Integer
+
+        recordId = CType(objJr.rs.Fields("ID").Value, Integer)
+
+        Dim dialogueCtrl As New BusinessLogic.Controllers.DialogueController()
+        Dim msg As Dialogue = dialogueCtrl.GetDialogueByRecordId(recordId)
+
+        Dim openDialogueArgs As New BusinessLogic.EventArg.OpenView.OpenDialogueEventArgs()
+        ' Replies sent in bulk open in the sent-in view, and all others open in the normal message
+        ' view.
+        If msg.DialogueStatus = BusinessLogic.Enums.DialogueStatusEnum.ResponseIsSentInBolk Then
+            openDialogueArgs.Mode = BusinessLogic.Enums.DialogueFormModesEnum.SentInMessagesView
+        Else
+            openDialogueArgs.Mode = BusinessLogic.Enums.DialogueFormModesEnum.MessagesView
+        End If
+        openDialogueArgs.RefToParentGUID = msg.MessageGUID
+        openDialogueArgs.Type = msg.MessageType
+
+        ' The e-prescription check and the cave and prescription texts apply only in Norway. The
+        ' texts are fetched even when UseFM is off, through the SFM helper. Dialogues are checked
+        ' with the Remittance draft type.
+        If OpusGlobal.Instance().App.Country = OPUS.Main.OpusCountry.Norge Then
+            If BusinessLogic.Const.General.UseFM Then
+                Dim prescriptions = GetEPrescriptions()
+
+                If Not CanContinueWithRemittanceOrRemittanceResponse(prescriptions, EPrescriptionDraftTypeMessage.Remittance) Then
+                    Exit Sub
+                End If
+            End If
+
+            openDialogueArgs.FmCaveText = GetFmCaveText()
+            openDialogueArgs.FmPrescriptionText = GetFmPrescriptionText()
+            openDialogueArgs.OpenedFromJournal = True
+
+        End If
+
+        MessageBroker.Instance.PostMessage(Me, openDialogueArgs, MessageQueues.Default)
+    End Sub
+
+    Private Function GetEPrescriptions() As List(Of Prescription)
+        Dim allEprescriptions As List(Of Prescription) = GetEPrescriptionsInUse()
+
+        ' An empty list becomes Nothing, so callers see the same value for "no prescriptions" and
+        ' "could not read".
+        If allEprescriptions IsNot Nothing AndAlso allEprescriptions.Count > 0 Then
+            Return allEprescriptions
+        Else
+            Return Nothing
+        End If
+    End Function
 End Class

@@ -212,4 +212,127 @@ Partial Public Class Journal
 
 #End Region
 
+
+    Private Sub FileDeleted(ByVal eventSender As Object, ByVal eventArgs As FileChangeEventArgs)
+        UserMessage.ShowInformation(String.Format(OPUS.BusinessLogic.Properties.Resources.FileControllerFileDeleted, eventArgs.FileData.FileTitle))
+        Dim event_Renamed As Main.AuditEvent
+        Dim strText As String
+
+        ' Permanent and ordinary deletions get different audit events so the trail can tell them
+        ' apart.
+        If eventArgs.PermanentDelete Then
+            event_Renamed = Main.AuditEvent.DeleteFileHandlingPermanently
+            strText = "Delete file item permanently " & eventArgs.FileData.FileTitle
+        Else
+            event_Renamed = Main.AuditEvent.DeleteFileHandling
+            strText = "Delete file item " & eventArgs.FileData.FileTitle
+        End If
+        Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, _
+                        clsAudit.AuditTable.NoTable, eventArgs.FileData.DentalRecordID, 0, _
+                        OPUS.Original.clsAudit.AuditType.NoType, event_Renamed, _
+                        clsAudit.AuditSeverity.Medium, strText, False)
+
+        ' A second audit record is written only when the deletion bypassed the usual rule with a
+        ' reason.
+        If eventArgs.HasBypassReason Then
+            event_Renamed = Main.AuditEvent.DeleteFileHandlingReason
+            strText = String.Format("{0}: {1}", OPUS.UI.Main.Properties.Resources.frmPatientBase_Reason, eventArgs.ReasonText)
+            ' Keeps the reason audit text at 255 characters at most.
+            If strText.Length > 255 Then
+                strText = strText.Substring(0, 255)
+            End If
+            Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, _
+                    clsAudit.AuditTable.NoTable, eventArgs.FileData.DentalRecordID, 0, _
+                    OPUS.Original.clsAudit.AuditType.NoType, event_Renamed, _
+                    clsAudit.AuditSeverity.Medium, strText, False)
+        End If
+    End Sub
+
+    Private Sub mnuRecall_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Dim ds_temp As DataSet
+            ' Company-specific texts are read for the active business; otherwise business 0
+            ' supplies the shared texts. Report text ID 460 is used in both cases.
+            If OpusGlobal.Instance.ActiveBusiness.UseCompanySpecificReportTexts OrElse (OpusGlobal.Instance.App.MinorType = OPUS.Main.MinorApplicationType.ReportText AndAlso UpgradeSupport.OpusLang = 0) Then
+                ds_temp = OpusGlobal.Instance.MainWebService.GetReportTexts(OpusGlobal.Instance.ActiveBusiness.BLID, 460)
+            Else
+                ds_temp = OpusGlobal.Instance.MainWebService.GetReportTexts(0, 460)
+            End If
+
+            ' With no text rows nothing is printed or recorded, whichever answer the user gives.
+            If ds_temp.Tables("rptTekster").Rows.Count < 1 Then
+                If UserMessage.ShowQuestion(Me, ProjectResources.frmPrintRecallCardFromJournal_errMess) = System.Windows.Forms.DialogResult.Yes Then
+                    Exit Sub
+                End If
+            Else
+                Dim patientName As String
+                patientName = OpusGlobal.Instance.ActiveCustomer.DisplayedName
+                Dim response As DialogResult
+                response = UserMessage.ShowQuestion(Me, String.Format(ProjectResources.frmJournalRecallConfirmation, patientName))
+                If response = Windows.Forms.DialogResult.Yes Then
+
+                    Dim args As New OpenRecallFromJournalEventArgs
+                    Dim strHeader As String
+                    Dim strText As String
+
+
+                    ' Only the first text row supplies the header and message.
+                    strHeader = NotDBNullString(ds_temp.Tables("rptTekster").Rows(0).Item("Overskrift"))
+                    strText = NotDBNullString(ds_temp.Tables("rptTekster").Rows(0).Item("Tekst"))
+                    args.ds = ds_temp
+                    args.dataMember = "rptTekster"
+                    args.postageLetter = False
+                    args.postagePaid = False
+                    args.headerText = strHeader
+                    args.messageText = strText
+
+                    MessageBroker.Instance.PostMessage(Me, args)
+
+                    ' After the recall print request is posted, an entry with code 22602 and
+                    ' status "U" is added to the patient record, stamped with today's date.
+                    Dim dataRecord As OPUS.Data.Main.DataRecord = New OPUS.Data.Main.DataRecord
+                    dataRecord = New OPUS.Data.Main.DataRecord
+                    dataRecord.Code = 22602
+                    dataRecord.CodeX = Nothing
+                    dataRecord.Status = "U"
+                    dataRecord.BusinessLicenseID = OpusGlobal.Instance.ActiveBusiness.BLID
+                    dataRecord.CustomerID = OpusGlobal.Instance.ActiveCustomer.ActorID
+                    dataRecord.EmployeeLicenseID = OpusGlobal.Instance.ActiveEmployee.ELID
+                    dataRecord.RecordText = ProjectResources.strJournalRecallRow + " " + Today.ToShortDateString
+                    dataRecord.Invoiced = False
+                    dataRecord.Amount = Nothing
+                    Dim dataSet_temp As New DataSet
+                    OpusGlobal.Instance.InsertRecord(Me, dataRecord)
+                    OpusGlobal.Instance.DoRefreshDentalForms(Nothing)
+                End If
+            End If
+
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Private Sub EPrescriptionColPopup()
+        Try
+            Dim agent As New HealthCareAgent
+            ' The personal number is passed without dashes.
+            agent.PersonalNumber = OpusGlobal.Instance.ActiveEmployee.DisplayedPersonalNo.Replace("-", "")
+
+
+            Dim userHasWriteAccess As Boolean = OpusGlobal.Instance.Permission.HasAccess(Main.Entity.EPrecription, Main.Permission.Administrate)
+            ' Three slots; only the first two are filled here.
+            Dim serviceParameters(2) As Object
+            serviceParameters(0) = ExternalServiceTypeID.EPrecription
+            serviceParameters(1) = agent
+            mnuEreceptHandler = externalServiceController.GetContextMenu(serviceParameters, userHasWriteAccess)
+            ' The controller may return no menu, in which case nothing is shown.
+            If (Not mnuEreceptHandler Is Nothing) Then
+                mnuEreceptHandler.Show(Me, PointToClient(New Point(System.Windows.Forms.Control.MousePosition.X, System.Windows.Forms.Control.MousePosition.Y)))
+            End If
+        Catch ex As Exception
+            ' Errors are only written to the console; the user sees nothing.
+            Console.WriteLine(ex.Message)
+        End Try
+        System.Windows.Forms.Application.DoEvents()
+    End Sub
 End Class

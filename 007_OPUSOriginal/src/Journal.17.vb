@@ -163,4 +163,195 @@ Partial Public Class Journal
         PrintBehAvtale(lngRefTBID, blnSplittedPeriods, "", "", True, False)
     End Sub
 
+
+    Friend Sub OpenJournalInPlanningMode()
+        ' The button is checked first so the shared handler sees the checked state.
+        PlannedButton.Checked = True
+        ToolStripButton1To4_Clicked(PlannedButton, Nothing)
+    End Sub
+
+    Private Function InCorrectDisplayModeForMacro(ByVal mode As DisplayMode) As Boolean
+        Return mode = DisplayMode.Maintenance Or mode = DisplayMode.Planning
+    End Function
+
+    Private Function CreateTeeth() As Boolean
+        Dim ST As SnomedCTStat
+        Dim id As Integer
+        Dim rsStat As Jr
+        Dim i As Short
+
+        CreateTeeth = True
+
+        If objPas.Code1 >= 0 Then
+            Dim b_SkjultFinnes As Boolean = False
+            Dim b_SkjultFinnesIkkeForAlle As Boolean = False
+            Dim tenner(3) As Boolean
+
+            rsStat = New Jr
+            If rsStat.rs.ActiveConnection Is Nothing Then rsStat.rs.ActiveConnection = AdoCon
+            ' A keyset cursor lets RecordCount below return the real row count; a forward-only
+            ' cursor reports -1.
+            rsStat.rs.Open("Journal where PID = " & GLBPID, , ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
+
+            If rsStat.rs.EOF = False Then
+                While Not rsStat.rs.EOF
+                    'Hvis begge tekniker skjult ja er finnes
+                    If BNum(rsStat.rs.Fields("Kode").Value) = 10200 Or BNum(rsStat.rs.Fields("Kode").Value) = 10100 Or _
+                        (BNum(rsStat.rs.Fields("Kode").Value) = 10200 Or BNum(rsStat.rs.Fields("Kode").Value) = 10100) And BNum(rsStat.rs.Fields("Skjult").Value) = 1 Then
+                        b_SkjultFinnes = True
+                        ' The last row read for each of teeth 18, 28, 38 and 48 decides its flag.
+                        ' Code 10100 or 10200 clears it, and any other code sets it.
+                        Select Case BNum(rsStat.rs.Fields("Tann").Value)
+                            Case 18
+                                tenner(0) = False
+                            Case 28
+                                tenner(1) = False
+                            Case 38
+                                tenner(2) = False
+                            Case 48
+                                tenner(3) = False
+                        End Select
+                    Else
+                        b_SkjultFinnesIkkeForAlle = True
+                        Select Case BNum(rsStat.rs.Fields("Tann").Value)
+                            Case 18
+                                tenner(0) = True
+                            Case 28
+                                tenner(1) = True
+                            Case 38
+                                tenner(2) = True
+                            Case 48
+                                tenner(3) = True
+                        End Select
+                    End If
+                    rsStat.rs.MoveNext()
+                End While
+                ' The recordset is rewound after the scan. It stays open until the end of the
+                ' method.
+                rsStat.rs.MoveFirst()
+
+                ' This is True when every row has code 10100 or 10200, or when there are no rows
+                ' at all. It is False as soon as any other code exists.
+                If b_SkjultFinnes = True And b_SkjultFinnesIkkeForAlle = False Then
+                    _StatusButtonForPatient = True
+                ElseIf b_SkjultFinnes = True And b_SkjultFinnesIkkeForAlle = True Then
+                    _StatusButtonForPatient = False
+                ElseIf b_SkjultFinnes = False And b_SkjultFinnesIkkeForAlle = True Then
+                    _StatusButtonForPatient = False
+                End If
+            Else
+                _StatusButtonForPatient = True
+            End If
+
+
+            If (objPas.KjOrt = False) AndAlso (objNet.Utg1 = 5 Or objNet.Utg1 = 6 Or objNet.Utg1 = 2) Then
+                Dim autoAdding As Boolean = Convert.ToBoolean(_recordSettings.Item(RecordSettings.AutoAddStockCoveredTeeth).Value.ToString)
+
+                'Hvis ingen tenner finnes
+                If b_SkjultFinnes = False Then
+                    Dim minDate As Date
+                    If b_SkjultFinnesIkkeForAlle = True Then
+                        minDate = IkkeNullDato(ModODBC.sqlGet("SELECT Top 1 Dato FROM Journal WHERE PID = " & GLBPID & " ORDER BY Dato", True, Nothing))
+                        ' A zero date from the lookup falls back to the current time.
+                        If minDate = #12:00:00 AM# Then
+                            minDate = Now
+                        Else
+                            ' Dating the baseline 60 seconds before the earliest entry makes it
+                            ' sort first. An earliest entry at 10:00:00 gives 09:59:00.
+                            minDate = DateAdd(DateInterval.Second, -60, minDate)
+                        End If
+                    Else
+                        minDate = Now
+                    End If
+
+                    Dim dateOfBirth As Date = CType(OpusGlobal.Instance().ActiveCustomer, MainActor).BirthDate
+                    ' DateDiff by year counts calendar-year boundaries, not completed years.
+                    ' Someone born on 31 December counts as 13 on 1 January of the year thirteen
+                    ' later. From then on they get the permanent set.
+                    If DateDiff(DateInterval.Year, dateOfBirth, Today, FirstDayOfWeek.Monday, FirstWeekOfYear.Jan1) < 13 Then 'Set milk teeth
+                        Dim msgamelketenner As String = ""
+                        If rsStat.rs.RecordCount = 0 Then
+                            msgamelketenner = LoadResString("strAutomaticRegistrationOfMilkTeeth") & vbNewLine & LoadResString("strAutomaticRegistrationOfMilkTeeth2")
+                        Else
+                            msgamelketenner = LoadResString("strAutomaticRegistrationOfMilkTeeth3") & vbNewLine & LoadResString("strAutomaticRegistrationOfMilkTeeth4") & vbNewLine & LoadResString("strAutomaticRegistrationOfMilkTeeth2")
+                        End If
+
+                        If Not autoAdding Then
+                            autoAdding = UserMessage.ShowQuestion(msgamelketenner) = Windows.Forms.DialogResult.Yes
+                        End If
+
+                        If autoAdding Then
+                            ST = New SnomedCTStat(AdoCon)
+                            For i = 11 To 45
+                                ' Each baseline row is stored with code 10200, status 'D', RefTBID
+                                ' 0 and today's date in the text, but dated minDate. Its new ID is
+                                ' passed on for the SNOMED statistics update.
+                                id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10200 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, " & i & ", '[a] " & LoadResString(328) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
+                                ST.Snomed_UpdateStatFromID(id, False, False)
+                                ' Skipping from 15 to 20 lets Next land on 21, so the milk set is
+                                ' 11-15, 21-25, 31-35 and 41-45: 20 entries in all.
+                                If i = 15 Or i = 25 Or i = 35 Then i = i + 5
+                            Next
+
+                            ' False tells the caller that baseline entries were inserted. It is
+                            ' returned True when nothing was added.
+                            CreateTeeth = False
+                            Exit Function
+                        End If
+                    Else 'Set permanent teeth
+                        Dim msguttannsett As String = ""
+
+                        If rsStat.rs.RecordCount = 0 Then
+                            msguttannsett = LoadResString("strAutomaticRegistrationOfPermanentTeeth") & vbNewLine & LoadResString("strAutomaticRegistrationOfPermanentTeeth2")
+                        Else
+                            msguttannsett = LoadResString("strAutomaticRegistrationOfPermanentTeeth3") & vbNewLine & LoadResString("strAutomaticRegistrationOfPermanentTeeth4") & vbNewLine & LoadResString("strAutomaticRegistrationOfPermanentTeeth2")
+                        End If
+
+                        ' Without the setting, the question is asked only when RegMerged is
+                        ' DBNull. Otherwise no permanent teeth are added.
+                        If Not autoAdding AndAlso IsDBNull(CType(_opusGlobal.ActiveCustomer, Actor).drActor.Item("RegMerged")) Then
+                            autoAdding = UserMessage.ShowQuestion(msguttannsett) = Windows.Forms.DialogResult.Yes
+                        End If
+
+                        If autoAdding Then
+                            ST = New SnomedCTStat(AdoCon)
+                            For i = 0 To 3
+                                ' A wisdom tooth is added only when the last row read for it had a
+                                ' code other than 10100 or 10200. A tooth with no rows stays
+                                ' False.
+                                If tenner(i) = True Then
+                                    Select Case i
+                                        Case 0
+                                            id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, 18, '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
+                                        Case 1
+                                            id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, 28, '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
+                                        Case 2
+                                            id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, 38, '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
+                                        Case 3
+                                            id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, 48, '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
+                                    End Select
+
+                                    ST.Snomed_UpdateStatFromID(id, False, False)
+                                End If
+                            Next
+
+                            ST = New SnomedCTStat(AdoCon)
+                            For i = 11 To 47
+                                id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, " & i & ", '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
+                                ST.Snomed_UpdateStatFromID(id, False, False)
+                                ' Skipping from 17 to 20 lets Next land on 21, so the permanent
+                                ' set is 11-17, 21-27, 31-37 and 41-47: 28 entries. Teeth 18, 28,
+                                ' 38 and 48 are handled by the loop above.
+                                If i = 17 Or i = 27 Or i = 37 Then i = i + 3
+                            Next
+
+                            CreateTeeth = False
+                        End If
+                    End If
+
+                End If
+            End If
+            rsStat.rs.Close()
+        End If
+    End Function
 End Class

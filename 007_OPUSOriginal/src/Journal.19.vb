@@ -208,4 +208,104 @@ Partial Public Class Journal
 
         OpusGlobal.Instance.AuditAddRecord(Nothing, New OpusAuditEventArgs(OpusGlobal.Instance.ActiveEmployee.ActorID, OpusGlobal.Instance.ActiveBusiness.ActorID, OpusGlobal.Instance.ActiveCustomer.ActorID, Global.Opus.Main.AuditTable.Nothing, Nothing, Nothing, Global.Opus.Main.AuditType.Read, Global.Opus.Main.AuditEvent.JournalRegisterRemittanceResponsePrinted, Global.Opus.Main.AuditSeverity.Nothing, "Register remittance response printed", False))
     End Function
+
+    Private Sub mnuShowTreatmentRequest_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' The ID comes from the record currently positioned in objJr.rs.
+        Dim treatmentRequestID As Int32 = CInt(objJr.rs.Fields("ID").Value)
+        Dim treatmentRequest As TreatmentRequest = New TreatmentRequestController().GetTreatmentRequestByRecordId(treatmentRequestID)
+        Dim eventArg As New OpenTreatmentRequestEventArgs
+        eventArg.Mode = RemittanceFormModesEnum.ViewingOnly
+        eventArg.tr = treatmentRequest
+        MessageBroker.Instance.PostMessage(Me, eventArg, MessageQueues.General)
+    End Sub
+
+    Private Sub mnuTreatmentRequest_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim eventArg2 As New OpenTreatmentRequestEventArgs
+        eventArg2.Mode = RemittanceFormModesEnum.Create
+        MessageBroker.Instance.PostMessage(Me, eventArg2, MessageQueues.General)
+    End Sub
+
+    Private Sub ReverseTextComments(ByVal id As Integer)
+        Dim blnResult As Boolean
+        Dim lngRef As Long
+        Dim textCommentsController As New JournalController()
+        Dim selectedRowsDS As New DataSet
+        Try
+            selectedRowsDS = textCommentsController.GtalsaNixTextCommentByID(id)
+            If selectedRowsDS.Tables(0).Rows.Count > 0 Then
+                For Each row As DataRow In selectedRowsDS.Tables(0).Rows
+                    ' Each comment row is handled on its own, so a failure partway leaves earlier
+                    ' rows already processed.
+                    JOURNAL1.pAterforJournal(CInt(row("ID")), blnResult, lngRef, Nothing, -1)
+                Next
+            End If
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "CreateJournalTextRow")
+        End Try
+
+    End Sub
+
+    Private Sub mnuJournalPrintAnonymous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim rptJournal As New frm_rptJournal
+        ' Both anonymising settings are set before the dialog opens.
+        rptJournal.chkAnonymize_Journal.CheckState = CheckState.Checked
+        rptJournal.IsAnonymousInSupportView = True
+        rptJournal.ShowDialog()
+        ' Runs only after the modal report dialog has closed.
+        DeselectGridRows()
+    End Sub
+
+    Public Sub OpenDeviation(ByVal journalId As Integer)
+        Dim opendeviationEventArgs As New OpenDeviationEventArgs(journalId)
+        MessageBroker.Instance.PostMessage(Me, opendeviationEventArgs, MessageQueues.General)
+        ' Saved is read as soon as PostMessage returns. The handler must therefore have set it by
+        ' then, or no row is written.
+        If opendeviationEventArgs.Saved Then
+            Dim rsDB As New ADODB.Recordset
+            rsDB.Open("SELECT TOP 1 * FROM Journal WHERE ID = " & journalId, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
+            ' Replaces the whole text of the existing row with the deviation text.
+            rsDB.Fields("Tekst").Value = "Avvikelse registrerad. " & opendeviationEventArgs.DeviationText
+            rsDB.Update()
+            rsDB.Close()
+            VelgFraBase(True, False)
+        End If
+    End Sub
+
+    Public Sub NewDeviation()
+        ' Journal ID 0 opens the deviation view for a new deviation, not an existing one.
+        Dim opendeviationEventArgs As New OpenDeviationEventArgs(0)
+        MessageBroker.Instance.PostMessage(Me, opendeviationEventArgs, MessageQueues.General)
+        If opendeviationEventArgs.Saved Then
+            Dim deviationController As New BusinessLogic.Controllers.DeviationController
+
+            Dim rsDB As New ADODB.Recordset
+            rsDB.Open("SELECT TOP 1 * FROM Journal WHERE 0=1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
+            rsDB.AddNew()
+            rsDB.Fields("Tekst").Value = "Avvikelse registrerad: " & opendeviationEventArgs.DeviationText
+            rsDB.Fields("BID").Value = pubWID
+            rsDB.Fields("RID").Value = pubCID
+            rsDB.Fields("PID").Value = GLBPID
+            rsDB.Fields("Dato").Value = Now
+            rsDB.Fields("Kode").Value = CShort(22701)
+            rsDB.Fields("Hon").Value = 0
+            rsDB.Fields("Status").Value = "U"
+            rsDB.Fields("User_ID").Value = OpusGlobal.Instance.ActiveUser.UserID
+            rsDB.Fields("Fakturert").Value = 1
+            rsDB.Update()
+            ' The generated ID must be read after Update and before Close. SetRecordID below needs
+            ' it to link the deviation to this journal row.
+            Dim recid As Integer = IkkeNullTall(rsDB.Fields("ID").Value)
+            rsDB.Close()
+            deviationController.SetRecordID(opendeviationEventArgs.DeviationGUID, recid)
+            VelgFraBase(True, False)
+        End If
+    End Sub
+
+    Private Sub mnuDeviation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        OpenDeviation(IkkeNullTall(objJr.rs.Fields("ID").Value))
+    End Sub
+
+    Private Sub mnuNewDeviation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        NewDeviation()
+    End Sub
 End Class

@@ -367,4 +367,166 @@ Partial Public Class Journal
         Return thisInsertedRowAmount
     End Function
 
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Dim PrevCursor As Cursor
+        PrevCursor = Cursor.Current
+        Cursor.Current = Cursors.WaitCursor
+        Try
+
+            With Global.OPUS.Global.OpusGlobal.Instance()
+                RemoveHandler .RefreshDentalForms, AddressOf RefreshDentalForms
+                RemoveHandler .SignLines, AddressOf SignAllLines
+                RemoveHandler .ActiveEmployeeChanged, AddressOf ActiveEmployeeChanged
+                RemoveHandler .ActiveUserChanged, AddressOf ActiveUserChanged
+                RemoveHandler .ActiveCustomerChanged, AddressOf ActorChanged
+                RemoveHandler .ActiveCustomerRefreshed, AddressOf ActorRefreshed
+                RemoveHandler .VisiQuickImageReceived, AddressOf VisiQuickImageReceived
+            End With
+
+            If Disposing Then
+                If Not _KjTann_0 Is Nothing Then
+                    DisposeImage(_KjTann_0)
+                    _KjTann_0.Dispose()
+                    _KjTann_0 = Nothing
+                End If
+                If Not _KjTann_1 Is Nothing Then
+                    DisposeImage(_KjTann_1)
+                    _KjTann_1.Dispose()
+                    _KjTann_1 = Nothing
+                End If
+                If Not _KjTann_2 Is Nothing Then
+                    DisposeImage(_KjTann_2)
+                    _KjTann_2.Dispose()
+                    _KjTann_2 = Nothing
+                End If
+                If Not _KjTann_3 Is Nothing Then
+                    DisposeImage(_KjTann_3)
+                    _KjTann_3.Dispose()
+                    _KjTann_3 = Nothing
+                End If
+                If Not kjBilde Is Nothing Then
+                    Me.pic2.Controls.Remove(kjBilde)
+                    DisposeImage(kjBilde)
+                    kjBilde.Dispose()
+                    kjBilde = Nothing
+                End If
+                If Not kjTann0 Is Nothing Then
+                    Me.pic2.Controls.Remove(kjTann0)
+                    DisposeImage(kjTann0)
+                    kjTann0.Dispose()
+                    kjTann0 = Nothing
+                End If
+                If Not kjTann1 Is Nothing Then
+                    Me.pic2.Controls.Remove(kjTann1)
+                    DisposeImage(kjTann1)
+                    kjTann1.Dispose()
+                    kjTann1 = Nothing
+                End If
+                If Not kjTann2 Is Nothing Then
+                    Me.pic2.Controls.Remove(kjTann2)
+                    DisposeImage(kjTann2)
+                    kjTann2.Dispose()
+                    kjTann2 = Nothing
+                End If
+                If Not kjTann3 Is Nothing Then
+                    Me.pic2.Controls.Remove(kjTann3)
+                    DisposeImage(kjTann3)
+                    kjTann3.Dispose()
+                    kjTann3 = Nothing
+                End If
+
+                Me.PanelStatus.Controls.Remove(pic2)
+                Me.ToolStripContainer1.ContentPanel.Controls.Remove(PanelStatus)
+                Me.Controls.Remove(Me.ToolStripContainer1)
+
+                ' The buttons let go of their image lists before those lists are disposed below.
+                Me._cmdStart_0.ImageList = Nothing
+                Me._cmdStart_1.ImageList = Nothing
+                Me._cmdStart_2.ImageList = Nothing
+                Me.cmdFinn.ImageList = Nothing
+                Me._cmdStart_70.ImageList = Nothing
+                Me._cmdStart_71.ImageList = Nothing
+                Me._cmdStart_72.ImageList = Nothing
+                Me._cmdStart_73.ImageList = Nothing
+                Me._cmdStart_74.ImageList = Nothing
+                Me._cmdStart_75.ImageList = Nothing
+
+                Me._cmdStart_0.ImageList = Nothing
+                Me._cmdStart_1.ImageList = Nothing
+                Me._cmdStart_2.ImageList = Nothing
+                Me._cmdStart_3.ImageList = Nothing
+                Me._cmdStart_6.ImageList = Nothing
+                Me._cmdStart_8.ImageList = Nothing
+                Me._cmdStart_9.ImageList = Nothing
+                Me._cmdStart_10.ImageList = Nothing
+                Me._cmdStart_11.ImageList = Nothing
+
+                If Not ImageList1 Is Nothing Then
+                    DisposeImages(ImageList1)
+                    ImageList1.Dispose()
+                    ImageList1 = Nothing
+                End If
+                If Not ImageList2 Is Nothing Then
+                    DisposeImages(ImageList2)
+                    ImageList2.Dispose()
+                    ImageList2 = Nothing
+                End If
+                If Not ImageList3 Is Nothing Then
+                    DisposeImages(ImageList3)
+                    ImageList3.Dispose()
+                    ImageList3 = Nothing
+                End If
+                If Not ImageList4 Is Nothing Then
+                    DisposeImages(ImageList4)
+                    ImageList4.Dispose()
+                    ImageList4 = Nothing
+                End If
+
+                If Not (components Is Nothing) Then
+                    components.Dispose()
+                    components = Nothing
+                End If
+
+                ' Clears the shared default instance so it does not keep a disposed form.
+                If Not m_vb6FormDefInstance Is Nothing Then
+                    m_vb6FormDefInstance = Nothing
+                End If
+
+                If Not Me.Status1 Is Nothing Then
+                    Me.PanelStatus.Controls.Remove(Me.Status1)
+                    Me.Status1.Dispose()
+                    Me.Status1 = Nothing
+                End If
+
+                If Not Me.JournalStatus1 Is Nothing Then
+                    Me.ToolStripContainer1.ContentPanel.Controls.Remove(Me.JournalStatus1)
+                    Me.JournalStatus1.Dispose()
+                    Me.JournalStatus1 = Nothing
+                End If
+
+                If Not Me.journalDataSet Is Nothing Then
+                    Me.journalDataSet.Clear()
+                    Me.journalDataSet.Dispose()
+                    Me.journalDataSet = Nothing
+                End If
+
+                If Not Me.stringBuilder Is Nothing Then
+                    Me.stringBuilder.Remove(0, Me.stringBuilder.Length)
+                    Me.stringBuilder = Nothing
+                End If
+
+                ' Detaches the shared MainOpus.objJr recordset from its connection when this form
+                ' closes.
+                If Not MainOpus.objJr.rs.ActiveConnection Is Nothing Then
+                    MainOpus.objJr.rs.ActiveConnection = Nothing
+                End If
+            End If
+        Catch ex As Exception
+            VisErr(Me, ex, "Journal.Dispose")
+        Finally
+            Cursor.Current = PrevCursor
+        End Try
+        MyBase.Dispose(Disposing)
+    End Sub
 End Class

@@ -346,4 +346,18 @@ Partial Public Class Journal
         e.PasswordVerified = CheckPassword(OPUS_PW_Type.cPW_Worker, GetProviderEmployeeID(e.JournalSBID))
     End Sub
 
+
+    Private Function CanEditLockedDocumentRow(kode As Integer) As Boolean
+        ' In release builds locked document rows are never editable.
+        If BusinessLogic.Const.General.IsRelease Then
+            Return False
+        End If
+
+        Dim codes As Integer() = {22100, 22150, 29392, 29399, 32100, 32101, _
+                                  32102, 32103, 32104, 22800, 22801, 22802, _
+                                  22803, 22805, 22806, 22850}
+        ' The code must be in the list, and the user must also have Modify access to documents.
+        Return Array.IndexOf(codes, kode) >= 0 AndAlso
+               OpusGlobal.Instance().Permission.HasAccess(Main.Entity.Dokument, Main.Permission.Modify)
+    End Function
 End Class

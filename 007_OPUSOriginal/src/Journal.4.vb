@@ -466,4 +466,41 @@ Partial Public Class Journal
             End If
         End If
     End Sub
+
+    ''' <summary>
+    ''' A change is only acted on after load and outside Refreshing, and it is compared with the
+    ''' value captured on Enter.
+    ''' </summary>
+    Private Sub cboRefusjon_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboRefusjon.SelectedIndexChanged
+
+        If loaded And Not Refreshing Then
+            If oldRefusjon <> VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex) Then
+                ' If the user answers No, the combo keeps the new selection, but objPas and
+                ' oldRefusjon are left unchanged.
+                If (UserMessage.ShowWarningQuestion(Me, LoadResString(4006)) = DialogResult.Yes) Then
+                    ' The sibling discount notice appears only for refund categories 1 and 2, and
+                    ' only when that record setting is on.
+                    If (_recordSettings(RecordSettings.Soskenmoderarsjon).Value = True) AndAlso _
+                        (VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex) = 1 Or VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex) = 2) Then
+                        UserMessage.ShowInformation(LoadResString("strSoskenModerasjonQ"))
+                    End If
+                    objPas.Refusjon = CShort(VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex))
+                    objPas.UpdateOrthoRefund(objPas.Refusjon)
+                    ' Recalculating the agreement is optional; the refund category is saved either
+                    ' way.
+                    Dim laspopnet As DialogResult = UserMessage.ShowQuestion(Me, LoadResString(9347))
+                    If laspopnet = DialogResult.Yes Then
+                        modKjOrt.RecalcAvtale(GLBPID, CShort(VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex)))
+                    End If
+                    ' oldRefusjon is updated only after the change is accepted, so later changes
+                    ' compare against the last accepted value.
+                    oldRefusjon = CShort(VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex))
+                End If
+            End If
+        End If
+    End Sub
+
+    Private Sub cmdFinn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFinn.Click
+        VelgFraBase(True, False)
+    End Sub
 End Class

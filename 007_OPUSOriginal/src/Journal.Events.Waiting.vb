@@ -17,6 +17,7 @@ Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
 
+
 #Region "Filters: the grid is fetched again with the boxes' new state"
     ' VelgFraBase reads the filter boxes (chkVis1_4 planned steps, chkVis1_6 deleted rows, chkVis1_7 teeth, chkVis2_1..5
     ' the sums), so a click fetches the grid again.

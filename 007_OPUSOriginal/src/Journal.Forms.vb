@@ -64,8 +64,6 @@ Imports OPUS.UI.Main
 Imports OPUS.UI.Main.Helper
 Imports OPUS.UI.Main.Tanden
 Imports OPUS.Util
-Imports OPUS.[Global]
-Imports Opus.Global
 Imports RALLAVIK.BusinessLogic
 Imports RALLAVIK.BusinessLogic.Entities
 Imports RALLAVIK.BusinessLogic.Structs
@@ -74,7 +72,6 @@ Imports RALLAVIK.UI
 Imports RALLAVIK.UI.Components
 Imports RALLAVIK.UI.General
 Imports Rallavik.AutoReader
-Imports Rallavik.BusinessLogic
 Imports Rallavik.BusinessLogic.BLPatComm
 Imports Rallavik.BusinessLogic.BRecall
 Imports Rallavik.BusinessLogic.Enums
@@ -101,11 +98,10 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports log4net
-Imports vb = Microsoft.VisualBasic
 
 Partial Public Class Journal
 
-    ' From Journal.18.vb; waits for: Type 'frmMottKjeveorto' is not defined.
+    ' From Journal.18.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
     ''' Asks for the orthodontic contract, adds a child journal line with code 29371, and stores the
     ''' new child's ID in the parent row's SubID.
@@ -143,18 +139,74 @@ Partial Public Class Journal
         GlobalOpus.OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
     End Function
 
-    ' From Journal.19.vb; waits for: Type 'frm_rptJournal' is not defined.
-    Private Sub mnuJournalPrintAnonymous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim rptJournal As New frm_rptJournal
-        ' Both anonymising settings are set before the dialog opens.
-        rptJournal.chkAnonymize_Journal.CheckState = CheckState.Checked
-        rptJournal.IsAnonymousInSupportView = True
-        rptJournal.ShowDialog()
-        ' Runs only after the modal report dialog has closed.
-        DeselectGridRows()
+    ' From Journal.frm.3.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    ''' <summary>
+    ''' Registers a received referral. Users without Add permission on ReceivedReferral get an
+    ''' information message, and GLBLong is reset without opening the dialog.
+    ''' </summary>
+    Public Sub OpenReceivedReferal()
+        Dim f As frmMottaHenvisning
+        Dim Res As System.Windows.Forms.DialogResult
+        Dim d As Date?
+        If Not PermissionProvider.HasAccess(OPUS.Global.OpusGlobal.Instance.Permission, Main.Entity.ReceivedReferral, Main.Permission.Add) Then
+            UI.General.UserMessage.ShowInformation(Me, LoadResString("NoPermissionReferenceRegistration"))
+            GLBLong = 0
+            Exit Sub
+        End If
+
+        GLBString = ""
+        f = New frmMottaHenvisning()
+        f.FrmType = frmMottaHenvisning.FormType.Referall
+        If (objWkr.KjOrt AndAlso objPas.KjOrt) Then
+            'Set referal date to today
+            f.dtpHenvisningsDato.Value = Today
+            f.dtpHenvisningsDato.Value = Nothing
+        End If
+        Res = f.ShowDialog()
+        ' Taken before the OK check, so a cancelled dialog also overwrites the previous value.
+        Me.addFilesToRemittance = f.addFilesToRemittance
+        Refresh()
+        If Res = System.Windows.Forms.DialogResult.OK And GLBString <> "" Then
+            ' The referral date is optional. When the picker is empty, d stays Nothing and is
+            ' passed on as such.
+            If (f.dtpHenvisningsDato.Value Is Nothing) = False Then
+                d = CType(f.dtpHenvisningsDato.Value, Date)
+            End If
+            ' The new line is created only on OK with a non-empty GLBString.
+            Call InitNyJrLn(22150, 0, True, Nothing, System.Guid.Empty, Nothing, 1, d)
+        End If
+        ' Reset after the dialog, whether or not a line was added.
+        GLBLong = 0
     End Sub
 
-    ' From Journal.6.vb; waits for: 'RecordGroup' is not declared. It may be inaccessible due to its protection level.
+    ' From Journal.frm.3.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+	''' <summary>
+	''' Registers a received epicrisis. A new journal line is added only when the dialog returns OK
+	''' and has left a non-empty GLBString.
+	''' </summary>
+	Friend Sub MotEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotEpikrise.Click
+        Try
+            Dim Res As System.Windows.Forms.DialogResult
+            ' Cleared first, so a value left behind by an earlier dialog cannot trigger a new
+            ' line.
+            GLBString = ""
+            Dim f As New frmMottaHenvisning()
+            f.FrmType = frmMottaHenvisning.FormType.Epicrise
+            Res = f.ShowDialog()
+            ' Repaints the journal after the modal dialog closes and before the new line is added.
+            Refresh()
+            If Res = System.Windows.Forms.DialogResult.OK And GLBString <> "" Then
+                Call InitNyJrLn(22850, 0, False, 0, Nothing, 0, 1, Nothing)
+            End If
+            ' Reset on every path that does not throw, whether or not a line was added.
+            GLBLong = 0
+
+        Catch ex As Exception
+            HandleError(ex)
+        End Try
+	End Sub
+
+    ' From Journal.6.vb; waits for: 'Slett' is not declared (Journal.Written.Waiting.vb: it waits for SlettLinje)
     ''' <summary>
     ''' Handles every button in the cmdStart control array; the array index picks the action.
     ''' After most actions the buttons are refreshed when a patient is loaded, and
@@ -786,165 +838,4 @@ Partial Public Class Journal
 
         End Try
     End Sub
-
-    ' From Journal.frm.3.vb; waits for: Type 'frmMottaHenvisning' is not defined.
-	''' <summary>
-	''' Registers a received epicrisis. A new journal line is added only when the dialog returns OK
-	''' and has left a non-empty GLBString.
-	''' </summary>
-	Friend Sub MotEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotEpikrise.Click
-        Try
-            Dim Res As System.Windows.Forms.DialogResult
-            ' Cleared first, so a value left behind by an earlier dialog cannot trigger a new
-            ' line.
-            GLBString = ""
-            Dim f As New frmMottaHenvisning()
-            f.FrmType = frmMottaHenvisning.FormType.Epicrise
-            Res = f.ShowDialog()
-            ' Repaints the journal after the modal dialog closes and before the new line is added.
-            Refresh()
-            If Res = System.Windows.Forms.DialogResult.OK And GLBString <> "" Then
-                Call InitNyJrLn(22850, 0, False, 0, Nothing, 0, 1, Nothing)
-            End If
-            ' Reset on every path that does not throw, whether or not a line was added.
-            GLBLong = 0
-
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
-	End Sub
-
-    ' From Journal.frm.3.vb; waits for: Type 'frmMottaHenvisning' is not defined.
-    ''' <summary>
-    ''' Registers a received referral. Users without Add permission on ReceivedReferral get an
-    ''' information message, and GLBLong is reset without opening the dialog.
-    ''' </summary>
-    Public Sub OpenReceivedReferal()
-        Dim f As frmMottaHenvisning
-        Dim Res As System.Windows.Forms.DialogResult
-        Dim d As Date?
-        If Not PermissionProvider.HasAccess(OPUS.Global.OpusGlobal.Instance.Permission, Main.Entity.ReceivedReferral, Main.Permission.Add) Then
-            UI.General.UserMessage.ShowInformation(Me, LoadResString("NoPermissionReferenceRegistration"))
-            GLBLong = 0
-            Exit Sub
-        End If
-
-        GLBString = ""
-        f = New frmMottaHenvisning()
-        f.FrmType = frmMottaHenvisning.FormType.Referall
-        If (objWkr.KjOrt AndAlso objPas.KjOrt) Then
-            'Set referal date to today
-            f.dtpHenvisningsDato.Value = Today
-            f.dtpHenvisningsDato.Value = Nothing
-        End If
-        Res = f.ShowDialog()
-        ' Taken before the OK check, so a cancelled dialog also overwrites the previous value.
-        Me.addFilesToRemittance = f.addFilesToRemittance
-        Refresh()
-        If Res = System.Windows.Forms.DialogResult.OK And GLBString <> "" Then
-            ' The referral date is optional. When the picker is empty, d stays Nothing and is
-            ' passed on as such.
-            If (f.dtpHenvisningsDato.Value Is Nothing) = False Then
-                d = CType(f.dtpHenvisningsDato.Value, Date)
-            End If
-            ' The new line is created only on OK with a non-empty GLBString.
-            Call InitNyJrLn(22150, 0, True, Nothing, System.Guid.Empty, Nothing, 1, d)
-        End If
-        ' Reset after the dialog, whether or not a line was added.
-        GLBLong = 0
-    End Sub
-
-    ' From Journal.frm.4.vb; waits for: Type 'frmChangeTechnicianAmount' is not defined.
-    Private Sub mnuChangeTechnicianAmount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-
-            GLBLong = 0
-
-            Dim dblBaseTechnicanAmount = CSng(IkkeNullTall(objJr.rs.Fields("Hon").Value))
-
-            Dim dblNewTechnicanAmount = CSng(IkkeNullTall(objJr.rs.Fields("TechnicanAmount").Value))
-
-            Dim hasAlreadyMadeCorrection = CheckIfRowHasCorrectedDentalTechnicianAmount(CInt(objJr.rs.Fields("ID").Value))
-
-            Dim fChangeTechnicianAmount As New frmChangeTechnicianAmount(dblNewTechnicanAmount, dblBaseTechnicanAmount, hasAlreadyMadeCorrection)
-
-            ' Cancelling the dialog leaves everything unchanged. The original row is marked only
-            ' after OK.
-            If fChangeTechnicianAmount.ShowDialog() <> DialogResult.OK Then
-                Return
-            End If
-
-            dblNewTechnicanAmount = fChangeTechnicianAmount.TechnicianAmout
-
-            ' The original row is marked before the new rows are posted. If posting fails later,
-            ' it stays marked.
-            MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(objJr.rs.Fields("ID").Value), CStr(objJr.rs.Fields("Tekst").Value), CType(objJr.rs.Fields("Kode").Value, Short))
-
-            ' Remove all tech amount
-            Dim rs As New ADODB.Recordset
-            ' WHERE 0 = 1 returns no rows but gives the column layout. The keyset cursor with
-            ' optimistic locking allows AddNew.
-            rs.Open("SELECT * FROM Journal WHERE 0 = 1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-
-            rs.AddNew()
-
-            InitNewCorrectedDentalTechnicianRow(rs)
-
-            ' The reversing row negates the original amounts; Hon 500 becomes -500. A null value
-            ' leaves the field unset.
-            If Not IsDBNull(objJr.rs.Fields("Hon").Value) Then
-                ' Remove Amount
-                rs.Fields("Hon").Value = -CType(objJr.rs.Fields("Hon").Value, Single)
-            End If
-
-            If Not IsDBNull(objJr.rs.Fields("TechnicanAmount").Value) Then
-                ' Remove Amount
-                rs.Fields("TechnicanAmount").Value = -CType(objJr.rs.Fields("TechnicanAmount").Value, Single)
-            End If
-
-            rs.Fields("Tekst").Value = (ProjectResources.frmJournal_Adjusted & " " & Now.ToShortDateString & ": ") + objJr.rs.Fields("Tekst").Value
-
-            If OpusLang = OpusLanguage.English Then
-                rs.Fields("Fordeling").Value = "P"
-            End If
-
-            rs.Update()
-
-            ' The new ID is read after Update, from the same recordset.
-            MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(rs.Fields("ID").Value), CStr(rs.Fields("Tekst").Value), CType(rs.Fields("Kode").Value, Short))
-
-            rs.Close()
-
-            ' Add the adjustment row
-            rs = New ADODB.Recordset
-            rs.Open("SELECT * FROM Journal WHERE 0 = 1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-
-            rs.AddNew()
-
-            InitNewCorrectedDentalTechnicianRow(rs)
-
-            ' Only TechnicanAmount is set on this row here. For example, original 200, reversing
-            ' -200 and adjustment 250 give a net of 250.
-            rs.Fields("TechnicanAmount").Value = dblNewTechnicanAmount
-
-            rs.Fields("Tekst").Value = (ProjectResources.frmJournal_Adjustment & " " & Now.ToShortDateString & ": ") + objJr.rs.Fields("Tekst").Value
-
-            If OpusLang = OpusLanguage.English Then
-                rs.Fields("Fordeling").Value = "P"
-            End If
-
-            rs.Update()
-
-            MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(rs.Fields("ID").Value), CStr(rs.Fields("Tekst").Value), CType(rs.Fields("Kode").Value, Short))
-
-            rs.Close()
-
-            ' The forms are refreshed so the two new rows show.
-            OpusGlobal.Instance.DoRefreshDentalForms(Me, True, False)
-
-        Catch ex As Exception
-            ErrMod.VisErr(Me, ex, "Journal.mnuChangeTechnicianAmount_Click")
-        End Try
-    End Sub
-
 End Class

@@ -64,8 +64,6 @@ Imports OPUS.UI.Main
 Imports OPUS.UI.Main.Helper
 Imports OPUS.UI.Main.Tanden
 Imports OPUS.Util
-Imports OPUS.[Global]
-Imports Opus.Global
 Imports RALLAVIK.BusinessLogic
 Imports RALLAVIK.BusinessLogic.Entities
 Imports RALLAVIK.BusinessLogic.Structs
@@ -74,7 +72,6 @@ Imports RALLAVIK.UI
 Imports RALLAVIK.UI.Components
 Imports RALLAVIK.UI.General
 Imports Rallavik.AutoReader
-Imports Rallavik.BusinessLogic
 Imports Rallavik.BusinessLogic.BLPatComm
 Imports Rallavik.BusinessLogic.BRecall
 Imports Rallavik.BusinessLogic.Enums
@@ -101,1585 +98,10 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports log4net
-Imports vb = Microsoft.VisualBasic
 
 Partial Public Class Journal
 
-    ' From Journal.10.vb; waits for: 'MerkFlater' is not declared. It may be inaccessible due to its protection level.
-    Private Sub TannP_MouseDown(ByRef Index As Short, ByRef Button As Short, ByRef Shift As Short, ByRef x As Single, ByRef y As Single)
-        MerkFlater(Index, x, y)
-    End Sub
-
-    ' From Journal.10.vb; waits for: 'JusterHori' is not declared. It may be inaccessible due to its protection level.
-    Private Sub Mt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Status1.MtClick
-
-        If Status1.MtTag = "" Then
-            Status1.MtBackColor = Color.Red
-            Status1.MtTag = "1"
-
-            mtFilterButton.CheckState = System.Windows.Forms.CheckState.Checked
-        Else
-            ' Restores the default back colour, the same value TnLClick uses to clear a tooth. An
-            ' empty MtTag means the filter is off and "1" means on, and the toolbar button is kept
-            ' in step with it.
-            Status1.MtBackColor = System.Drawing.ColorTranslator.FromOle(CInt(-2147483633))
-            Status1.MtTag = ""
-
-            mtFilterButton.CheckState = System.Windows.Forms.CheckState.Unchecked
-        End If
-        ' Lets the new colour paint before the layout change and reload. Other queued events can
-        ' also run at this point.
-        System.Windows.Forms.Application.DoEvents()
-        JusterHori()
-        VelgFraBase(True, False)
-    End Sub
-
-    ' From Journal.10.vb; waits for: 'MerkFlater' is not declared. It may be inaccessible due to its protection level.
-    Private Sub Status1_TannPMouseDown1(ByVal sender As System.Object, ByVal e As AxStatusCtrl.__Status_TannPMouseDownEvent) Handles Status1.TannPMouseDown
-        MerkFlater(e.index, e.x, e.y)
-        System.Windows.Forms.Application.DoEvents()
-    End Sub
-
-    ' From Journal.10.vb; waits for: 'IniForm' is not declared. It may be inaccessible due to its protection level.
-    Private Sub ActiveEmployeeChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
-        Try
-            IniForm()
-
-            ' Fields are only hidden or shown when there is vertical room left below the split
-            ' container and pic(2).
-            If Me.ClientRectangle.Height - SplitContainer1.Top - pic(2).Height > 0 Then
-
-                If objPas.Code1 < 0 Then 'Degrade fields and label
-
-                    HideFieldsForCompany(True)
-                Else
-
-                    HideFieldsForCompany(False)
-                End If
-            End If
-
-            ' Student mode is only switched on here and is never cleared.
-            If objWkr.Employee.EmployeeType = Opus.Main.EmployeeType.Student Then
-                StudentButton.Checked = True
-                bStudentMode = True
-            End If
-
-            If objWkr.DentalSurgeon Then
-                ActivateDentalSurgeonMode(True)
-            Else
-                ActivateDentalSurgeonMode(False)
-            End If
-
-            If Not objWkr.Psychologist Then
-                ' Only the first checked psychologist filter is unchecked. Its click handler is
-                ' then called directly, because setting Checked in code does not raise Click.
-                If btnPsychologistDiagnose.Checked OrElse btnPsychologistPlanned.Checked OrElse btnPsychologistCompleted.Checked Then
-                    If btnPsychologistDiagnose.Checked Then
-                        btnPsychologistDiagnose.Checked = False
-                        ToolStripButton1To4_Clicked(btnPsychologistDiagnose, EventArgs.Empty)
-                    ElseIf btnPsychologistPlanned.Checked Then
-                        btnPsychologistPlanned.Checked = False
-                        ToolStripButton1To4_Clicked(btnPsychologistPlanned, EventArgs.Empty)
-                    ElseIf btnPsychologistCompleted.Checked Then
-                        btnPsychologistCompleted.Checked = False
-                        ToolStripButton1To4_Clicked(btnPsychologistCompleted, EventArgs.Empty)
-                    End If
-                Else
-                    VelgFraBase(True, False)
-                End If
-            Else
-                VelgFraBase(True, False)
-            End If
-
-            SetDocumentsMenu()
-            ResizeXrayPanel(False)
-
-            Dim currentGlobal As OpusGlobal = OpusGlobal.Instance()
-            ' The view is audited before the access check, so a view that is then denied still
-            ' leaves an audit entry.
-            Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, 0, 0, clsAudit.AuditType.View, clsAudit.AuditEvent.ViewRecord, clsAudit.AuditSeverity.Medium, "View Record PatientID " & GLBPID, False)
-
-            If Not currentGlobal.HasAccessToActiveCustomer() Then
-                ' The error is only shown when the active employee is responsible for this
-                ' customer. Otherwise the form closes without a message.
-                If currentGlobal.ActiveCustomer.RespEmployee_ID = OpusGlobal.Instance().ActiveEmployee.ActorID Then
-                    UserMessage.ShowError(LoadResString("strJournalPermissionToOpenDenied"))
-                End If
-
-                Me.Close()
-            End If
-        Catch ex As Exception
-            VisErr(Me, ex, "Journal.ActiveEmployeeChanged")
-        End Try
-    End Sub
-
-    ' From Journal.10.vb; waits for: 'IsActiveCustomerLocked' is not declared. It may be inaccessible due to its protection level.
-    Private Sub ActiveUserChanged(eventSender As Object, eventArgs As EventArgs)
-        Try
-            'load layout
-            JournalStatus1.LoadFormProgramatically()
-            IsActiveCustomerLocked()
-
-            Dim currentGlobal As OpusGlobal = OpusGlobal.Instance()
-
-            'check permission
-            If PermissionProvider.HasAccess(currentGlobal.Permission, Entity.PatientInfo, Permission.Read) Then
-                ' With Read on patient info, the form closes only when both the customer check and
-                ' the user check fail. Without Read, it always closes with the error.
-                If Not currentGlobal.HasAccessToActiveCustomer() AndAlso Not HasUserAccessToPatient(eventSender, eventArgs) Then
-                    'error
-                    If currentGlobal.ActiveCustomer.RespEmployee_ID = currentGlobal.ActiveEmployee.ActorID Then
-                        UserMessage.ShowError(LoadResString("strJournalPermissionToOpenDenied"))
-                    End If
-
-                    Me.Close()
-                End If
-            Else
-                'error
-                UserMessage.ShowError(LoadResString("strJournalPermissionToOpenDenied"))
-
-                Me.Close()
-            End If
-        Catch ex As Exception
-            VisErr(Me, ex, "Journal.ActiveUserChanged")
-        End Try
-    End Sub
-
-    ' From Journal.10.vb; waits for: 'EditOthers' is not a member of 'Permission'.
-    Private Function CheckPermissionForUser() As Boolean
-        ' An emergency login skips every edit check.
-        If OpusGlobal.Instance.EmergencyLoginActive Then
-            Return True
-        End If
-
-        Dim allowEditForOwn As Boolean = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.JournalEntry, Permission.Edit)
-        Dim allowEditForOthers As Boolean = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Entity.JournalEntry, Permission.EditOthers)
-
-        ' Edit alone allows editing only a patient whose responsible employee is the active
-        ' employee. EditOthers widens this to anyone. EditOthers without Edit yields False.
-        If allowEditForOwn Then
-            'sjekk egne eller andres
-            If allowEditForOthers Or (OpusGlobal.Instance.ActiveCustomer.ActorType = OPUS.Data.Main.ActorType.Patient And OpusGlobal.Instance.ActiveCustomer.RespEmployee_ID = OpusGlobal.Instance.ActiveEmployee.ActorID) Then
-                allowEditForOwn = True
-            Else
-                allowEditForOwn = False
-            End If
-        End If
-
-        Return allowEditForOwn
-    End Function
-
-    ' From Journal.10.vb; waits for: Type 'RefreshDentalFormsDelegate' is not defined.
-    Private Sub RefreshDentalForms(eventSender As Object, eventArgs As RefreshDentalFormsEventArgs)
-        'Effect: handles Global.RefreshDentalForms
-
-        PerformanceLogger.Instance.LogPerformance("Journal: Handling delegate refresh call", "Start", "RefreshDentalForms")
-
-        ' Raised from other threads. Invoke re-enters this handler on the UI thread and blocks
-        ' until it finishes.
-        If Me.InvokeRequired Then
-            Dim d As New RefreshDentalFormsDelegate(AddressOf RefreshDentalForms)
-            Me.Invoke(d, New Object() {eventSender, eventArgs})
-        Else
-            Try
-                If eventArgs.CreateTeeth = True Then
-                    PerformanceLogger.Instance.LogPerformance("Handling delegate refresh call", "Call Create teeth", "RefreshDentalForms")
-                    CreateTeeth()
-                End If
-
-                ' Reset on every refresh. It is set again only for Norway, when setting 5000/27 is
-                ' true and the personal number is non-empty and numeric.
-                _checkStartTreatmentTVR2008 = False
-
-                If _opusGlobal.App.Country = OpusCountry.NO Then
-                    Dim dnpValid = False
-
-                    'verify dnp validity
-                    If Not String.IsNullOrEmpty(CType(_opusGlobal.ActiveCustomer, Data.Main.MainActor).PersonalNo) AndAlso IsNumeric(CType(_opusGlobal.ActiveCustomer, Data.Main.MainActor).PersonalNo) Then
-                        dnpValid = True
-                    End If
-
-                    If CBool(_opusGlobal.Setting.GetSetting(5000, 27)) AndAlso dnpValid Then
-                        _checkStartTreatmentTVR2008 = True
-                    End If
-                End If
-
-                ' When the active customer changed, the journal reload and the buttons are
-                ' skipped. Only the graphics refresh below still runs.
-                If Not eventArgs.ActiveCustomerChanged Then
-                    PerformanceLogger.Instance.LogPerformance("Handling delegate refresh call", "Call VelgFraBase(reload journal)", "RefreshDentalForms")
-                    VelgFraBase(True, False)
-                    'show journalbuttons
-                    PerformanceLogger.Instance.LogPerformance("Handling delegate refresh call", "Preparing journal buttons", "RefreshDentalForms")
-                    SettKnapper(iVenstreKnapp)
-                    ResizeXrayPanel(False)
-                End If
-
-                PerformanceLogger.Instance.LogPerformance("Handling delegate refresh call", "Call force refresh", "RefreshDentalForms")
-                JournalStatus1.RecordGraphics.RecordGraphicsUI.ForceRefresh()
-
-                PerformanceLogger.Instance.LogPerformance("Handling delegate refresh call", "Done", "RefreshDentalForms")
-            Catch ex As Exception
-                ' Every failure, including a setting that CBool cannot convert, is swallowed
-                ' without notice.
-                Err.Clear()
-            End Try
-        End If
-    End Sub
-
-    ' From Journal.11.vb; waits for: 'ShowFordelningText' is not declared. (Both copies, JOURNAL1.2.Gaps.vb and the competing
-    ' JOURNAL1.6.vb, call modIslandsk's SetRefundRateIs, SetRefundRateOrthoIs, OpusIsTRRefundText and OpusIsTRRefundOrthoText in
-    ' their Icelandic branch; they stand nowhere, and no Icelandic orthodontic refund rate stands anywhere. The rest builds:
-    ' 062's Sykemelding, 023's cls_HELFO (both referenced by 007), MinorApplicationType.Odontology, PasientmanagementREGCODE,
-    ' JOURNAL1.IsPrintoutRecord (JOURNAL1.Grid.vb) and FinnInitialer (UpgradeSupport.FinnInitialer.vb).)
-    ''' <summary>
-    ''' Turns the current objJr record into one journal grid row and updates the tooth chart arrays
-    ''' and the form's running totals. The chart is updated even for rows that end up hidden. Only
-    ''' rows with visRad True are added to rows. The record must already be positioned; this method
-    ''' does not move objJr.
-    ''' </summary>
-    Private Sub ProcessJournalRow(rows As List(Of DataGridViewRow))
-        Dim flate, tann As Short
-        Dim antallUFlater As Short
-        Dim tannSystem As Short
-        Dim pasientAndel As Double
-        Dim visRad As Boolean
-        Dim radId, brukerId, reskontroId, refTbId As Integer
-        Dim status As modFaktura.AppRecStatus
-        Dim res As Integer
-        Dim minutter As Short
-
-        Dim takst As String = ""
-        Dim takstId As String 'Bnr = takstnr
-        Dim internt As String = ""
-        Dim orgKode, kode, codeX, codeY As Short
-        Dim kjeve As Short
-        Dim beskrivelse As String = ""
-        Dim flater(5) As Boolean
-        Dim dato, behDato As Date       'behandlingsdato, oppgjørsdato
-        Dim fakturert, skjult As Boolean
-        Dim oTekst As String = ""
-        Dim Files As String = "0"
-        radId = DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value) 'journalradenes ID 
-        brukerId = DataKonv.IkkeNullTall(objJr.rs.Fields("BID").Value) 'brukernr 
-        Dim studentActorId As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("StudentActor_ID").Value)
-        reskontroId = DataKonv.IkkeNullTall(objJr.rs.Fields("RID").Value) 'reskontroid 
-        takst = DataKonv.IkkeNull(objJr.rs.Fields("Takst").Value) 'takstnr 
-        takstId = DataKonv.IkkeNull(objJr.rs.Fields("TakstID").Value) 'Searchname (takstnr)
-        internt = DataKonv.IkkeNull(objJr.rs.Fields("TakstIDText").Value) 'Description
-        minutter = DataKonv.IkkeNullTall(objJr.rs.Fields("TidsDebTid").Value)
-        dato = DataKonv.IkkeNullDato(objJr.rs.Fields("Dato").Value) 'DateBegin
-
-        Dim ErInnkallingVerdi As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value)
-        Dim coX As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value)
-
-        ' Attachments are looked up through fileController only for these codes with CodeX 1.
-        ' Otherwise the Files column of the recordset decides below.
-        If ((ErInnkallingVerdi = 22100 Or ErInnkallingVerdi = 22150 Or ErInnkallingVerdi = 22803 Or ErInnkallingVerdi = 22850) And coX = 1) Then
-            Dim JournalId As Integer = objJr.rs.Fields("ID").Value
-            If fileController.HasAttachments(JournalId) Then
-                Files = "1"
-            End If
-        ElseIf (ErInnkallingVerdi = 22950 Or ErInnkallingVerdi = 22951) And coX = 1 Then
-            Dim JournalId As Integer = objJr.rs.Fields("ID").Value
-            If fileController.HasAttachments(JournalId) Then
-                Files = "1"
-            End If
-        End If
-
-        ' Fields("Files") on an ADODB recordset raises an error when the column is absent. The
-        ' loop checks that the column exists first, comparing length and then the name without
-        ' case. An attachment already found above is not overwritten.
-        If Files = "0" Then
-            For Each Field As ADODB.Field In objJr.rs.Fields
-                If Field.Name.Length = 5 AndAlso UCase(Field.Name) = "FILES" Then
-                    Files = DataKonv.IkkeNull(objJr.rs.Fields("Files").Value)
-                    Exit For
-                End If
-            Next
-        End If
-
-        ' Sick-note status is fetched only for 22910 rows that reference another record. Otherwise
-        ' status keeps its default.
-        If (ErInnkallingVerdi = 22910 AndAlso DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value) > 0) Then
-            Dim sykemelding As New OPUS.Helfo.Sykemelding(AdoCon)
-            status = sykemelding.SjekkStatus(objJr.rs.Fields("RefTBID").Value, coX)
-
-        End If
-
-
-        If (IsEreseptNorway(ErInnkallingVerdi, DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value))) Then
-            res = eReseptStatus(objJr.rs.Fields("ID").Value)
-        End If
-
-        behDato = DataKonv.IkkeNullDato(objJr.rs.Fields("BehDato").Value) 'BehandlingsDato
-        kjeve = DataKonv.IkkeNullTall(objJr.rs.Fields("Jaw").Value) 'Hvor er Jaw benevnt??
-
-        ' Material text, when present, goes on a second line. Without it, X-ray lab price codes
-        ' with AlternativeId get the doctor number appended.
-        If Trim(DataKonv.IkkeNull(objJr.rs.Fields("MaterialText").Value).ToString) = "" Then
-            beskrivelse = DataKonv.IkkeNull(objJr.rs.Fields("Tekst").Value)
-
-            Dim altId As Boolean = DataKonv.IkkeNullBool(objJr.rs.Fields("AlternativeId").Value)
-            Dim clinicPriceCode As String = DataKonv.IkkeNull(objJr.rs.Fields("TakstIDText").Value)
-            If ((altId = True) And (modFinsk.IsXrayLabb(clinicPriceCode))) Then
-
-                beskrivelse = beskrivelse + String.Format(ProjectResources.DoctorSFNumber, objJr.rs.Fields("AlternativeId").Value.ToString)
-            End If
-        Else
-
-            beskrivelse = (DataKonv.IkkeNull(objJr.rs.Fields("Tekst").Value)) & Environment.NewLine & DataKonv.IkkeNull(objJr.rs.Fields("MaterialText").Value)
-
-        End If
-        orgKode = DataKonv.IkkeNullTall(objJr.rs.Fields("OrgKode").Value)
-        kode = DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value) 'Kode
-        codeX = DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value)
-        codeY = DataKonv.IkkeNullTall(objJr.rs.Fields("CodeY").Value)
-        flater(1) = DataKonv.IkkeNullBool(objJr.rs.Fields("FL1").Value) 'Overflater
-        flater(2) = DataKonv.IkkeNullBool(objJr.rs.Fields("FL2").Value)
-        flater(3) = DataKonv.IkkeNullBool(objJr.rs.Fields("FL3").Value)
-        flater(4) = DataKonv.IkkeNullBool(objJr.rs.Fields("FL4").Value)
-        flater(5) = DataKonv.IkkeNullBool(objJr.rs.Fields("FL5").Value)
-        tann = DataKonv.IkkeNullTall(objJr.rs.Fields("Tann").Value) 'Tand
-        skjult = DataKonv.IkkeNullBool(objJr.rs.Fields("Skjult").Value)
-        oTekst = DataKonv.IkkeNull(objJr.rs.Fields("Status").Value)
-        fakturert = DataKonv.IkkeNullBool(objJr.rs.Fields("Fakturert").Value)
-        refTbId = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
-        Dim useTvrTVR99 As Boolean = DataKonv.IkkeNullBool(objJr.rs.Fields("TVR99").Value)
-        Dim TVR_InsuranceSystemValue As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("InsuranceSystem").Value)
-        Dim Ded1Value As String = DataKonv.IkkeNull(objJr.rs.Fields("Debitering").Value)
-        Dim Ded2Value As String = DataKonv.IkkeNull(objJr.rs.Fields("Fordeling").Value)
-        Dim RefusjonValue As Short = DataKonv.IkkeNullTall(objJr.rs.Fields("Refusjon").Value)
-        Dim ForhojdErsValue As Boolean = DataKonv.IkkeNullBool(objJr.rs.Fields("ForhojdErs").Value)
-        Dim PriceTypeValue As Short = DataKonv.IkkeNullTall(objJr.rs.Fields("PriceType").Value)
-        Dim TakstIDRefValue As String = DataKonv.IkkeNull(objJr.rs.Fields("TakstIDRef").Value)
-        Dim TVRIDValue As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("TVRID").Value)
-        Dim TSIDValue As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("TSID").Value)
-        Dim SBIDValue As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("SBID").Value)
-        Dim StudentSignedTs As Date = DataKonv.IkkeNullDato(objJr.rs.Fields("StudentSignDate").Value)
-        Dim TeacherApprovedTs As Date = DataKonv.IkkeNullDato(objJr.rs.Fields("TeacherApprovedDate").Value)
-        Dim HonorarValue As Double = DataKonv.IkkeNullTall(objJr.rs.Fields("Hon").Value)
-        Dim FK1Value, FK2Value, FK3Value As Double
-        ' For OpusLang 4 with kode 22000 all three FK amounts stay 0. The insurance cells and
-        ' totals below then get nothing from this row.
-        If Not (OpusLang = 4 And kode = 22000) Then
-            FK1Value = DataKonv.IkkeNullTall(objJr.rs.Fields("FkHon").Value)
-            FK2Value = DataKonv.IkkeNullTall(objJr.rs.Fields("FkHon1").Value)
-            FK3Value = DataKonv.IkkeNullTall(objJr.rs.Fields("FkHon2").Value)
-        End If
-
-        Dim searchName As String = DataKonv.IkkeNull(objJr.rs.Fields("TakstIDRef").Value)
-        Dim TechnicanAmount As Double = DataKonv.IkkeNullTall(objJr.rs.Fields("TechnicanAmount").Value)
-
-        'Endo-special cases
-        If (kode = 27500 Or kode = 29397) Then
-            ' For 27500 and 29397 the technician column shows the full fee instead of
-            ' TechnicanAmount.
-            TechnicanAmount = DataKonv.IkkeNullTall(objJr.rs.Fields("Hon").Value)
-        End If
-        Dim xColor As eColor = DataKonv.IkkeNullTall(objJr.rs.Fields("Color").Value)
-
-        If skjult And Not visSkjult Then
-            visRad = False
-        Else
-            visRad = True
-        End If
-
-        ' A hidden 24400 or 12100 row tied to a reference is still shown when a tooth is being
-        ' viewed. The viewed tooth's label turns red.
-        If visTann > 0 And skjult And visSkjult = False And ((kode = 24400 And refTbId > 0) Or (kode = 12100 And refTbId > 0)) Then
-            visRad = True
-            Status1.SetTnLBackColor(visTann, ColorTranslator.ToOle(Color.Red))
-        End If
-        Dim use65OpplastingTekst As Boolean = False
-        If tann > 0 Then
-            ' Tooth numbers above 50 are charted 40 lower, so 65 uses the slot for 25. The flag
-            ' lets the original 65 be restored before the name cell is filled.
-            If tann > 50 Then
-                tann = tann - 40
-                use65OpplastingTekst = True
-            End If
-
-            ' The "Prim" tag survives from earlier rows. Any other tag is cleared, so 10200 on an
-            ' earlier row keeps the tooth marked primary.
-            If Status1.TnLTag(tann) <> "Prim" Then
-                Status1.TnLTag(tann) = ""
-            End If
-
-            ' Diagnosed 10100 and 10200 switch the tooth between permanent and primary captions.
-            ' Their rows are shown only when hidden rows are shown.
-            If oTekst = "D" Or oTekst = "STD" Then
-                Select Case kode
-                    Case 10100
-                        DTann(tann) = kode
-                        UTann(tann) = kode
-                        UTrau(tann) = 0
-                        DTrau(tann) = 0
-                        UEndo(tann) = 0
-                        DEndo(tann) = 0
-                        For flate = 1 To 5
-                            DFlate(tann, flate) = 0
-                            UFlate(tann, flate) = 0
-                        Next flate
-                        visRad = visSkjult
-                        Select Case objWkr.ToothSystem
-                            Case 1
-                                tannSystem = 1
-                            Case Else
-                                tannSystem = 0
-                        End Select
-                        ' The caption already marks a primary tooth here: 3 characters in tooth
-                        ' system 1, or a number above 50 in system 0. Only then is it converted to
-                        ' permanent.
-                        If (tannSystem = 1 And Len(Status1.TnLCaption(tann)) = 3) Or (tannSystem = 0 And Val(Status1.TnLCaption(tann)) > 50) Then
-                            Status1.TnLCaption(tann) = JOURNAL1.ConvertToPermTooth(Status1.TnLCaption(tann))
-                            Status1.TnLTag(tann) = "Perm"
-                        End If
-                    Case 10200
-                        visRad = visSkjult
-                        Select Case objWkr.ToothSystem
-                            Case 1
-                                tannSystem = 1
-                            Case Else
-                                tannSystem = 0
-                        End Select
-                        If (tannSystem = 1 And Len(Status1.TnLCaption(tann)) = 2) Or (tannSystem = 0 And Val(Status1.TnLCaption(tann)) < 50) Then
-                            Status1.TnLCaption(tann) = JOURNAL1.ConvertToPrimTooth(Status1.TnLCaption(tann))
-                            Status1.TnLTag(tann) = "Prim"
-                        End If
-                End Select
-            End If
-
-            ' Code 24100 never marks single surfaces, even when FL1-FL5 are set.
-            If kode <> 24100 Then
-                For flate = 1 To 5
-                    If flater(flate) Then
-                        Select Case oTekst
-                            Case "U"
-                                UFlate(tann, flate) = kode
-                                DFlate(tann, flate) = 0
-                                antallUFlater = antallUFlater + 1
-                            Case "P"
-                                PFlate(tann, flate) = kode
-                            Case "D"
-                                DFlate(tann, flate) = kode
-                                ' For codes 10000-10006 the surface value is offset by codeX, e.g.
-                                ' kode 10003 with codeX 2 stores 10005. codeY = 1 then clears the
-                                ' surface whatever was stored.
-                                If (kode >= 10000 And kode <= 10006) AndAlso codeX > 0 Then
-                                    DFlate(tann, flate) = DFlate(tann, flate) + codeX
-                                End If
-                                If codeY = 1 Then
-                                    DFlate(tann, flate) = 0
-                                End If
-                        End Select
-                    End If
-                Next flate
-            End If
-        End If
-
-        Select Case oTekst
-            Case "U", "STU", "PSU"
-
-                ' With the "PSU" view only PSU rows show. Otherwise done rows show under "U" or
-                ' the empty view, and PSU rows stay hidden. The chart is still updated for hidden
-                ' rows.
-                If jrVisning = "PSU" Then
-                    If oTekst <> "PSU" Then
-                        visRad = False
-                    End If
-                Else
-                    If (jrVisning <> "U" And jrVisning <> "") Or oTekst = "PSU" Then
-                        visRad = False
-                    End If
-                End If
-
-                Select Case kode
-                    Case 24400
-                        If tann > 0 Then UTrau(tann) = 1
-                    Case 28200, 20950
-                        If tann > 0 Then UTrau(tann) = 2
-                    Case 28100
-                        If tann > 0 Then
-                            ' Rows are applied in recordset order. 3 is written only when no
-                            ' earlier row set 1 or 2, so a later 28100 cannot downgrade a stronger
-                            ' marker.
-                            If UTrau(tann) = 0 Then
-                                UTrau(tann) = 3
-                            End If
-                        End If
-                    ' 29400 To 29599 is inclusive. codeY = 1 marks the endo as 2 instead of 1.
-                    Case 29400 To 29599, 20900
-                        If tann > 0 Then
-                            If codeY = 1 Then
-                                UEndo(tann) = 2
-                            Else
-                                UEndo(tann) = 1
-                            End If
-                        End If
-                    Case Else
-                        ' This applies only to a whole-tooth treatment: no surface flagged and a
-                        ' real tooth. The listed codes and ranges are excluded, so they never
-                        ' overwrite the tooth state.
-                        If Not flater(1) And Not flater(2) And Not flater(3) And Not flater(4) And Not flater(5) And tann > 0 Then
-                            If (kode < 24100 Or kode >= 24300) And (kode < 21000 Or kode >= 21100) And kode <> 22100 And kode <> 25000 And kode <> 25500 And kode <> 27000 And kode <> 24000 And kode <> 28100 And kode <> 27500 And (kode < 29000 Or kode >= 29300) Then
-                                'Identifiser ev bergese på tann?
-                                If Not ((jrVisning = "P" Or jrVisning = "D") And kode = 26500) Then
-                                    ' A tooth diagnosed with 10200 keeps that diagnosis, and 28000
-                                    ' keeps DTann too. Other whole-tooth treatments clear the
-                                    ' diagnosis.
-                                    If DTann(tann) <> 10200 And kode <> 28000 Then
-                                        DTann(tann) = 0
-                                    End If
-                                End If
-                                UTann(tann) = kode
-                                For flate = 1 To 5
-                                    UFlate(tann, flate) = 0
-                                    DFlate(tann, flate) = 0
-                                Next flate
-                                ' 28000 and 26500 wipe trauma and endo markers for both done and
-                                ' diagnosed state. The treatment replaces what was there.
-                                If kode = 28000 Or kode = 26500 Then
-                                    UTrau(tann) = 0
-                                    DTrau(tann) = 0
-                                    UEndo(tann) = 0
-                                    DEndo(tann) = 0
-                                End If
-                            End If
-                        ElseIf kode = 25000 Then
-                            For flate = 1 To 5
-                                If codeY = 1 Then
-                                    DFlate(tann, flate) = 0
-                                End If
-                            Next flate
-                        End If
-                End Select
-                ' Code range 28000-28099 sets both planned and diagnosed tooth state.
-                If kode >= 28000 And kode < 28100 Then
-                    pTann(tann) = kode
-                    DTann(tann) = kode
-                End If
-                If kode >= 10500 And kode < 10600 Then
-                    If tann > 0 Then DAgenesi(tann) = 1
-                End If
-            Case "P", "STP", "PSP"
-
-                If jrVisning = "PSP" Then
-                    If oTekst <> "PSP" Then
-                        visRad = False
-                    End If
-                Else
-                    ' Unlike done and diagnosed rows, planned rows are hidden under the empty view
-                    ' and show only under "P" (or "PSP" for PSP rows).
-                    If jrVisning <> "P" Or oTekst = "PSP" Then visRad = False
-                End If
-
-                Select Case kode
-                    Case 24400
-                        If tann > 0 Then PTrau(tann) = 1
-                    Case 28200, 20950
-                        If tann > 0 Then PTrau(tann) = 2
-                    Case 28100
-                        If tann > 0 Then
-                            If PTrau(tann) = 0 Then
-                                PTrau(tann) = 3
-                            End If
-                        End If
-                    Case 29400 To 29599
-                        If tann > 0 Then PEndo(tann) = 1
-                    Case Else
-                        If Not flater(1) And Not flater(2) And Not flater(3) And Not flater(4) And Not flater(5) Then
-                            If tann > 0 Then
-                                If Not (kode >= 24100 And kode < 24300) And kode <> 28100 And kode <> 27500 And kode <> 25000 And kode <> 25500 And kode <> 27000 And Not (kode >= 29000 And kode < 29300) Then
-                                    pTann(tann) = kode
-                                    For flate = 1 To 5
-                                        PFlate(tann, flate) = 0
-                                    Next flate
-                                    If kode = 28000 Or kode = 26500 Then
-                                        PTrau(tann) = 0
-                                        PEndo(tann) = 0
-                                        ' For the "P" view only, planned 28000 and 26500 also
-                                        ' clear diagnosed trauma and endo, so the planned chart
-                                        ' shows the tooth without them.
-                                        If jrVisning = "P" Then
-                                            DTrau(tann) = 0
-                                            DEndo(tann) = 0
-                                        End If
-                                    End If
-                                End If
-                            End If
-                        End If
-                End Select
-                If kode >= 10500 And kode < 10600 Then
-                    If tann > 0 Then DAgenesi(tann) = 1
-                End If
-            Case "D", "STD", "PSD"
-
-                If jrVisning = "PSD" Then
-                    If oTekst <> "PSD" Then
-                        visRad = False
-                    End If
-                Else
-                    If (jrVisning <> "D" And jrVisning <> "") Or oTekst = "PSD" Then visRad = False
-                End If
-
-                Select Case kode
-                    Case 12100
-                        If tann > 0 Then DTrau(tann) = 1
-                    Case 12600
-                        If tann > 0 Then
-                            If DTrau(tann) = 0 Then
-                                DTrau(tann) = 3
-                            End If
-                        End If
-                    Case 12400 To 12403
-                        If tann > 0 Then
-                            DEndo(tann) = 1
-                            UEndo(tann) = 0
-                        End If
-                    Case Else
-                        If Not flater(1) And Not flater(2) And Not flater(3) And Not flater(4) And Not flater(5) And tann > 0 Then
-                            If (kode < 12000 Or kode >= 12100) And kode <> 12200 And kode <> 12300 And kode <> 12500 Then
-                                DTann(tann) = kode
-                                If kode = 10100 Then
-                                    pTann(tann) = kode
-                                End If
-                                For flate = 1 To 5
-                                    DFlate(tann, flate) = 0
-                                Next flate
-                            End If
-                        ElseIf kode = 11000 Then
-                            For flate = 1 To 5
-                                If codeY = 1 Then
-                                    DFlate(tann, flate) = 0
-                                End If
-                            Next flate
-                        End If
-                End Select
-                If kode = 10300 Then
-                    UEndo(tann) = 0
-                    DEndo(tann) = 0
-                End If
-                If kode >= 10500 And kode < 10600 Then
-                    If tann > 0 Then DAgenesi(tann) = 1
-                End If
-            Case "F", "STF"
-                If Not (jrVisning = "F" Or jrVisning = "") Then
-                    visRad = False
-                End If
-            Case "T", "STT"
-                If jrVisning <> "T" And jrVisning <> "" Then
-                    visRad = False
-                End If
-        End Select
-
-        If visRad Then 'Show atleast one of the two strings?
-
-            Dim row As New DataGridViewRow
-
-            Dim icons As System.Drawing.Bitmap
-
-            ' TR response colouring applies only to this contact type with OpusLang 4. The Filter
-            ' stays set after this row. The code-based row colours further down can overwrite this
-            ' BackColor.
-            If (objPas.ContactType = -32000 And OpusLang = 4) Then
-                objISClaimMessageJr.rs.Filter = "Record_ID = " & CType(radId, String)
-                If Not objISClaimMessageJr.rs.EOF Then
-                    Dim tr_result As Integer = DataKonv.IkkeNullTall(objISClaimMessageJr.rs.Fields("TRResponse").Value)
-                    Select Case tr_result
-                        Case 0
-                            row.DefaultCellStyle.BackColor = Color.Orange
-                        Case 1
-                            row.DefaultCellStyle.BackColor = Color.Green
-                        Case Else
-                            row.DefaultCellStyle.BackColor = Color.Red
-                    End Select
-                End If
-            End If
-
-            ' Cells exist only after CreateCells, so every Cells(...) access must follow it. The
-            ' BackColor above sits on the row style and may come first.
-            row.CreateCells(DV) 'ACT-910
-            row.Height = 16
-
-            row.Cells(SSCol.Status).Value = LCase(oTekst)
-
-            Select Case xColor
-                Case eColor.Red
-                    row.Cells(SSCol.Status).Style.BackColor = System.Drawing.Color.Red
-                Case eColor.Green
-                    row.Cells(SSCol.Status).Style.BackColor = System.Drawing.Color.Green
-                Case eColor.Blue
-                    row.Cells(SSCol.Status).Style.BackColor = System.Drawing.Color.Blue
-                    row.Cells(SSCol.Status).Style.ForeColor = System.Drawing.Color.White
-            End Select
-
-            'Tannlegen/brukeren
-            row.Cells(SSCol.BID).Value = GetProviderNo(brukerId)
-            row.Cells(SSCol.BID).ToolTipText = OpusGlobal.Instance().DSControlFiller.GetEmployeeDisplayedNameByLicenseID(brukerId) & _
-                                            "    <" & OpusGlobal.Instance().DSControlFiller.GetBusinessDisplayedNameByBusinessLicenseID(reskontroId) & ">"
-
-            Dim userId As Object = DataKonv.IkkeNullTall(objJr.rs.Fields("User_ID").Value)
-            ' objJr2 is filtered to one user at a time. The filter is left in place, so
-            ' consecutive rows by the same user skip re-filtering. An empty result leaves the User
-            ' cell blank.
-            If userId > 0 Then
-                'Brukeren fins i tabellen Users. Det kan være for mange brukere for å legge dem alle i Wkr!!!
-                If objJr2.rs.EOF = False Then objJr2.rs.MoveFirst()
-                If objJr2.rs.EOF Then
-                    objJr2.rs.Filter = ("UserID = " & userId.ToString)
-                ElseIf userId.ToString <> objJr2.rs.Fields("UserID").Value.ToString Then
-                    objJr2.rs.Filter = ("UserID = " & userId.ToString)
-                End If
-                If objJr2.rs.EOF = False Then
-                    row.Cells(SSCol.User).Value = objJr2.rs.Fields("Username").Value.ToString
-                    row.Cells(SSCol.User).ToolTipText = objJr2.rs.Fields("FullName").Value.ToString
-                End If
-            End If
-
-            If OpusGlobal.Instance().App.MinorType = Main.MinorApplicationType.Odontology Then
-                row.Cells(SSCol.Klinikk).Value = FinnKlinikkNavn(reskontroId)
-            End If
-
-            'Behandlingsdato
-            If IsDate(dato) Then
-                row.Cells(SSCol.Dato).Value = dato
-                If OpusLang = 0 Then
-                    If mod_Tekniker.BNum(objJr.rs.Fields("Fordeling").Value) > 0 Then
-                        row.Cells(SSCol.Dato).ToolTipText = dato.ToString("G") & _
-                        " - " & GetString("ResText_Insurancelist", "Insurancelist", False) & ": " & mod_Tekniker.BNum(objJr.rs.Fields("InsuranceSystem").Value)
-                    Else
-                        row.Cells(SSCol.Dato).ToolTipText = dato.ToString("G")
-                    End If
-                ElseIf OpusLang = 1 Then
-                    row.Cells(SSCol.Dato).ToolTipText = dato.ToString("G")
-                ElseIf OpusLang = 3 Then
-                    If mod_Tekniker.BNum(objJr.rs.Fields("Fordeling").Value) > 0 Then
-                        If Not IsDBNull(objJr.rs.Fields("InsuranceList_GUID").Value) Then
-                            row.Cells(SSCol.Dato).ToolTipText = dato.ToString("G") & " - " & GetString("ResText_Insurancelist", "Insurancelist", False) & ": KELA " & modFinsk.GetFIInsuranceListInsuranceSystem(Guid.Parse(objJr.rs.Fields("InsuranceList_GUID").Value))
-                        Else
-                            row.Cells(SSCol.Dato).ToolTipText = dato.ToString("G")
-                        End If
-                    Else
-                        row.Cells(SSCol.Dato).ToolTipText = dato.ToString("G")
-                    End If
-                Else
-                    'Do it to all other countries/languages not mentioned above
-                    row.Cells(SSCol.Dato).ToolTipText = dato.ToString("G")
-                End If
-            End If
-
-            ' This is a string comparison, so "1", or any text sorting after "0", shows the paper
-            ' clip. An empty Files value sorts before "0" and gets EmptyBitmap.
-            If Files > "0" Then
-                icons = My.Resources.paperclip
-                icons.MakeTransparent(Color.White)
-            Else
-                icons = EmptyBitmap
-            End If
-
-            row.Cells(SSCol.Files).Value = icons
-
-            ' For 22910 the sick-note status icon replaces the attachment icon. status was read
-            ' only when RefTBID > 0. A status not listed here keeps the icon chosen above.
-            If (ErInnkallingVerdi = 22910) Then
-                Select Case status
-                    Case modFaktura.AppRecStatus.Sendt
-                        icons = My.Resources.sending
-                        icons.MakeTransparent(Color.White)
-                    Case modFaktura.AppRecStatus.OK
-                        icons = My.Resources.sent_ok
-                        icons.MakeTransparent(Color.White)
-                    Case modFaktura.AppRecStatus.Avvist, modFaktura.AppRecStatus.Feil
-                        icons = My.Resources.sent_fail
-                        icons.MakeTransparent(Color.White)
-                End Select
-
-                row.Cells(SSCol.Files).Value = icons
-            End If
-
-            ' The e-prescription status icon overrides whatever the Files cell holds so far. For
-            ' several states a non-zero CodeY selects the "_K" variant of the image.
-            If IsEreseptNorway(ErInnkallingVerdi, DataKonv.IkkeNullTall(objJr.rs.Fields("CodeX").Value)) Then
-                Select Case res
-                    Case eReseptRecStatus.RD_ReadyToSend
-                        If (DataKonv.IkkeNullTall(objJr.rs.Fields("CodeY").Value) = 0) Then 'EMED-1783
-                            row.Cells(SSCol.Files).Value = ProjectResources.EPrescriptionNorway_status_1_er_ready_to_send
-                        Else
-                            row.Cells(SSCol.Files).Value = My.Resources.EPrescriptionNorway_status_1_er_ready_to_send_K
-                        End If
-
-                    Case eReseptRecStatus.RD_Sent
-                        row.Cells(SSCol.Files).Value = ProjectResources.EPrescriptionNorway_status_2_er_rf_sent
-
-                    Case eReseptRecStatus.RD_Printed
-                        row.Cells(SSCol.Files).Value = ProjectResources.EPrescriptionNorway_status_3_er_printed
-                    Case eReseptRecStatus.RD_Faxed
-                        If (DataKonv.IkkeNullTall(objJr.rs.Fields("CodeY").Value) = 0) Then
-                            row.Cells(SSCol.Files).Value = ProjectResources.EPrescriptionNorway_status_4_er_fax
-                        Else
-                            row.Cells(SSCol.Files).Value = My.Resources.EPrescriptionNorway_status_4_er_fax_K
-                        End If
-                    Case eReseptRecStatus.RD_Phoned
-                        If (DataKonv.IkkeNullTall(objJr.rs.Fields("CodeY").Value) = 0) Then
-                            row.Cells(SSCol.Files).Value = ProjectResources.EPrescriptionNorway_status_5_er_phone
-                        Else
-                            row.Cells(SSCol.Files).Value = My.Resources.EPrescriptionNorway_status_5_er_phone_K
-                        End If
-                    Case eReseptRecStatus.RD_Unknown
-                        row.Cells(SSCol.Files).Value = ProjectResources.EPrescriptionNorway_status_6_er_unknown
-                    Case eReseptRecStatus.RD_Local
-                        If (DataKonv.IkkeNullTall(objJr.rs.Fields("CodeY").Value) = 0) Then
-                            row.Cells(SSCol.Files).Value = My.Resources.EPrescriptionNorway_status_7_er_local
-                        Else
-                            row.Cells(SSCol.Files).Value = ProjectResources.EPrescriptionNorway_status_7_er_local_K
-
-                        End If
-
-                    Case eReseptRecStatus.R3_LocalReplaced
-                        row.Cells(SSCol.Files).Value = ProjectResources.EPrescriptionNorway_status_8_er_rf_status_T_seponering
-                    Case eReseptRecStatus.RD_Signed
-                        row.Cells(SSCol.Files).Value = My.Resources.Numbers_9
-
-                End Select
-
-            End If
-
-            row.Cells(SSCol.Gruppe).Value = JOURNAL1.GrNavn(kode, oTekst, codeY)
-            If tann > 0 Then
-                ' Undoes the -40 shift from above, so the name cell shows 65 and not 25. The chart
-                ' arrays keep the shifted index.
-                If use65OpplastingTekst Then tann += 40
-                row.Cells(SSCol.Tn).Value = JOURNAL1.GetToothName(tann)
-                row.Cells(SSCol.Flate).Value = JOURNAL1.Flater(tann, flater(1), flater(2), flater(3), flater(4), flater(5), DataKonv.IkkeNullTall(objJr.rs.Fields("Surface").Value), 0)
-            Else
-                ' With OpusLang 4 the Jaw value is shown as two digits, e.g. 3 as "03". Elsewhere
-                ' only 1 (upper) and 2 (lower) get a text.
-                If OpusLang = 4 Then
-                    If IsNumeric(DataKonv.IkkeNull(objJr.rs.Fields("Jaw").Value)) Then
-                        row.Cells(SSCol.Tn).Value = Format(objJr.rs.Fields("Jaw").Value, "00")
-                    End If
-                Else
-                    Select Case kjeve
-                        Case 1
-                            row.Cells(SSCol.Tn).Value = GetJawText(JOURNAL1.Jaw.UpperJaw)
-                        Case 2
-                            row.Cells(SSCol.Tn).Value = GetJawText(JOURNAL1.Jaw.LowerJaw)
-                    End Select
-                End If
-
-            End If
-
-            row.Cells(SSCol.Tekst).Value = beskrivelse
-            row.Cells(SSCol.ID).Value = CType(radId, String)
-
-            ' Price, insurance and totals are filled only for done and planned rows. Diagnosis and
-            ' other rows get none of this.
-            If oTekst = "U" Or oTekst = "P" Or oTekst = "STU" Or oTekst = "STP" Or oTekst = "PSP" Or oTekst = "PSU" Then
-
-                Select Case OpusLang
-                    Case 0
-
-                        If IsDBNull(objJr.rs.Fields("InternalCode").Value) = False Then
-                            takstId = mod_Tekniker.BStr(objJr.rs.Fields("InternalCode").Value)
-                            row.Cells(SSCol.Takst).Value = takstId
-                            internt = takstId.ToString
-                        Else
-                            internt = ""
-                        End If
-
-                    Case 1
-
-                        If IsDBNull(objJr.rs.Fields("InternalCode").Value) = False Then
-                            row.Cells(SSCol.ProductID).Value = mod_Tekniker.BStr(objJr.rs.Fields("InternalCode").Value)
-                        End If
-
-                        If DataKonv.IkkeNullTall(objJr.rs.Fields("InsuranceSystem").Value) = 200807 Then
-
-                            If studentActorId = 0 Then
-                                If DataKonv.IkkeNull(objJr.rs.Fields("TakstIDRef").Value) <> "" Then
-                                    row.Cells(SSCol.Takst).Style.ForeColor = Color.Blue
-                                Else
-                                    row.Cells(SSCol.Takst).Style.ForeColor = Color.Black
-                                End If
-                            End If
-                            row.Cells(SSCol.Diagnose).Value = DataKonv.IkkeNull(objJr.rs.Fields("DiagnosisCode").Value)
-                        Else
-                            row.Cells(SSCol.Diagnose).Value = ""
-                        End If
-
-                        ' A non-zero Length counts as True. Format "000" pads a numeric price
-                        ' number, e.g. "7" becomes "007". The TVR99 branch keeps it unpadded.
-                        If takstId.Length Then
-                            If Not useTvrTVR99 Then
-                                internt = VB6.Format(takstId, "000") & " " & LTrim(Trim(Ded1Value))
-                            Else
-                                internt = takstId & " " & LTrim(Trim(Ded1Value))
-                            End If
-                            row.Cells(SSCol.Takst).Value = internt
-                        Else
-                            internt = ""
-                        End If
-                    Case 3
-                        row.Cells(SSCol.Takst).Value = internt
-                    Case 4
-                        row.Cells(SSCol.Takst).Value = internt
-                    Case Else
-
-                        If takstId.Length Then
-                            takstId = VB6.Format(takstId, "000")
-                            row.Cells(SSCol.Takst).Value = takstId
-                            internt = takstId.ToString
-                        Else
-                            internt = ""
-                        End If
-
-                End Select
-
-                row.Cells(SSCol.Takst).ToolTipText = String.Format("{0}: {1} | {2}: {3} | {4}: {5}", _
-                    LoadResString(9470), _
-                    DataKonv.IkkeNull(objJr.rs.Fields("InternalCode").Value), _
-                    LoadResString(9471), _
-                    DataKonv.IkkeNull(objJr.rs.Fields("PriceCode").Value), _
-                    LoadResString(9472), _
-                    internt)
-
-                row.Cells(SSCol.t).Value = takst
-                If minutter <> 0 Then
-                    row.Cells(SSCol.Min).Value = CType(minutter, String)
-                End If
-
-                ' The patient share starts from the fee only when bUseInsurencePatient is set.
-                ' Country branches below subtract FK1, e.g. 500 - 200 shows 300.
-                If HonorarValue <> 0 Then
-                    If bUseInsurencePatient Then
-                        pasientAndel = HonorarValue
-                    End If
-                    row.Cells(SSCol.Hon).Value = HonorarValue
-                ElseIf kode >= 24000 Or (kode >= 1000 And kode < 4000) Then
-                    Select Case kode
-                        Case PasientmanagementREGCODE.incomplete_master_service
-                        Case PasientmanagementREGCODE.Protese_Laging_plate_mal
-                            If codeX <> 1 Then
-                                row.Cells(SSCol.Hon).Value = 0
-                            End If
-                        Case Else
-                            'For all other CodeX by default add price 0
-                            row.Cells(SSCol.Hon).Value = 0
-                    End Select
-                End If
-
-                If TechnicanAmount <> 0 Then
-                    row.Cells(SSCol.Technical).Value = TechnicanAmount
-                End If
-
-                If OpusLang = 0 Then
-                    row.Cells(SSCol.PaymentDivision).Value = ShowFordelningText(useTvrTVR99, Ded2Value, Ded1Value, _
-                                                                               ForhojdErsValue, TakstIDRefValue, RefusjonValue, _
-                                                                               CType(TVR_InsuranceSystemValue, Norsk.OpusNInsuranceSystem), 0, 0, Nothing)
-                ElseIf OpusLang = 1 Then
-                    ' For OpusLang 1, insurance system 200807 is treated as TVR99 for the payment
-                    ' text. PriceType is kept only for 200807 rows with a non-zero Kode and a
-                    ' price number.
-                    Dim useTvrTVR99Temporary As Boolean = False
-                    If (useTvrTVR99 = True OrElse TVR_InsuranceSystemValue = 200807) Then
-                        useTvrTVR99Temporary = True
-                    End If
-                    If (TVR_InsuranceSystemValue <> 200807 OrElse DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value) = 0 OrElse takstId.Length = 0) Then
-                        PriceTypeValue = 0
-                    End If
-                    row.Cells(SSCol.PaymentDivision).Value = ShowFordelningText(useTvrTVR99Temporary, Ded2Value, Ded1Value, _
-                                                                               ForhojdErsValue, TakstIDRefValue, RefusjonValue, 0, _
-                                                                               PriceTypeValue, 0, Nothing)
-                ElseIf OpusLang = 3 Then
-                    Dim ExaminationInterval As Short
-                    Dim ExaminationPurpose As Nullable(Of Boolean)
-
-                    ExaminationInterval = DataKonv.IkkeNullTall(objJr.rs.Fields("ExaminationInterval").Value)
-                    If OpusLang = 3 Then
-                        ExaminationPurpose = DataKonv.RemoveDbNull(objJr.rs.Fields("ExaminationPurpose").Value)
-                    End If
-                    row.Cells(SSCol.PaymentDivision).Value = ShowFordelningText(useTvrTVR99, Ded2Value, Ded1Value, _
-                                                                        ForhojdErsValue, TakstIDRefValue, RefusjonValue, _
-                                                                        0, 0, ExaminationInterval, ExaminationPurpose)
-                Else
-                    row.Cells(SSCol.PaymentDivision).Value = ShowFordelningText(useTvrTVR99, Ded2Value, Ded1Value, _
-                                                                               ForhojdErsValue, TakstIDRefValue, RefusjonValue, _
-                                                                               0, 0, 0, Nothing)
-                End If
-                Select Case OpusLang
-                    Case 0
-
-                        ' The test joins the searchName text and the Refusjon digits, e.g. "501"
-                        ' and 15 give "50115". These two results take the insurance branch even
-                        ' with FK1 at 0.
-                        If (FK1Value <> 0 And Ded1Value <> "") Or ((searchName & CType(RefusjonValue, String)) = "50115" Or (searchName & CType(RefusjonValue, String)) = "50110") Then
-                            pasientAndel = pasientAndel - FK1Value
-                            row.Cells(SSCol.Insurance1).Value = FK3Value
-                            row.Cells(SSCol.Insurance2).Value = FK1Value
-                            If TakstIDRefValue <> "" Then
-                                If TSIDValue > 0 Then
-                                    row.Cells(SSCol.InsuranceRequest).Value = "s"
-                                End If
-                                If TVRIDValue > 0 Then
-                                    row.Cells(SSCol.InsuranceClaim).Value = "o"
-                                End If
-                            End If
-                        ElseIf FK2Value <> 0 Or (searchName & CType(RefusjonValue, String) = "50115" Or searchName & CType(RefusjonValue, String) = "50110") Then
-                            row.Cells(SSCol.Insurance1).Value = FK3Value
-                            If TakstIDRefValue <> "" Then
-                                If TSIDValue > 0 Then
-                                    row.Cells(SSCol.InsuranceRequest).Value = "s"
-                                End If
-                                If TVRIDValue > 0 Then
-                                    row.Cells(SSCol.InsuranceClaim).Value = "r"
-                                End If
-                            End If
-                        End If
-                    Case 1
-                        Dim TVR_Value_65 As Double
-                        Dim Refusjon_value_50 As Double
-                        Dim Refusjon_value_58 As Double
-                        Dim RecordCannotBeEdited As Boolean = False
-                        If (TVR_InsuranceSystemValue = 200807) Then
-                            If ((DataKonv.IkkeNullTall(objJr.rs.Fields("Kode").Value) <> 0)) Then
-                                ' Not TVR record, any ES spec. treatment is allowed
-                                If (takstId.Length <> 0 OrElse ShowReferencePriceForLockedJournalRow(takstId, objJr.rs)) Then
-                                    row.Cells(SSCol.ReferencePrice).Value = FK3Value
-                                End If
-                            End If
-                        ElseIf (useTvrTVR99 = True AndAlso takstId.Length <> 0) Then 'This prevents showing of the TVR modifications for the treatments where no price D.9998
-                            If Ded2Value = "F" Then
-                                Call Svensk.TVRBasProtProt65(objPas.PasFDato, HonorarValue, HonorarValue, _
-                                                    HonorarValue, ForhojdErsValue, takstId, True, _
-                                                    Refusjon_value_50, TVR_Value_65, Refusjon_value_58, _
-                                                    dato, Ded2Value, kode, codeX, orgKode, RecordCannotBeEdited)
-                            Else
-                                Call Svensk.TVRBasProtProt65(objPas.PasFDato, HonorarValue, FK1Value, FK3Value, ForhojdErsValue, takstId, True, _
-                                                    Refusjon_value_50, TVR_Value_65, Refusjon_value_58, _
-                                                    dato, Ded2Value, kode, codeX, orgKode, RecordCannotBeEdited)
-                            End If
-                            'TVR REFUSION MOKA
-                            If Refusjon_value_50 <> 0 Then
-                                row.Cells(SSCol.Insurance1).Value = Refusjon_value_50
-                            End If
-                            'PATIENT MOKA
-                            If TVR_Value_65 <> 0 Then
-                                row.Cells(SSCol.Insurance2).Value = TVR_Value_65
-                            End If
-                            'RODO REFUSJON  MOKA
-                            If Refusjon_value_58 <> 0 Then
-                                row.Cells(SSCol.Insurance2).Value = Refusjon_value_58
-                            End If
-                        End If
-                    Case 2
-
-                        If FK3Value <> 0 Then
-                            row.Cells(SSCol.Insurance1).Value = FK3Value
-                            '******Dette er fordelingen mellom den aktuelle avdeling og kommune.
-                        End If
-                        If FK1Value <> 0 Then
-                            If HonorarValue <> 0 Then
-                                pasientAndel = pasientAndel - FK1Value
-                            End If
-                            row.Cells(SSCol.Insurance2).Value = FK1Value
-                        End If
-
-                    Case 3
-
-                        If FK1Value <> 0 Then
-                            If HonorarValue <> 0 Then
-                                pasientAndel = pasientAndel - FK1Value
-                            End If
-                            row.Cells(SSCol.Insurance1).Value = FK1Value
-                        End If
-                    Case 4
-
-                        ' Unlike OpusLang 2 and 3, the FK1 share is subtracted here even when the
-                        ' fee is 0.
-                        pasientAndel = pasientAndel - FK1Value
-                        If FK3Value <> 0 Then
-                            row.Cells(SSCol.Insurance1).Value = FK3Value
-                        End If
-
-                        If FK1Value <> 0 Then
-                            row.Cells(SSCol.Insurance2).Value = FK1Value
-                        End If
-
-                End Select
-
-                ' PatPayAmount stays empty when the share works out to exactly 0.
-                If bUseInsurencePatient And pasientAndel <> 0 Then
-                    row.Cells(SSCol.PatPayAmount).Value = VB6.Format(pasientAndel, "Fixed")
-                End If
-
-                If oTekst = "U" Or oTekst = "STU" Or oTekst = "PSU" Then
-                    If IsPrintoutRecord(kode, objPas.ContactType, codeY) Then
-                        If Not row.Cells(SSCol.Hon).Value Is Nothing AndAlso row.Cells(SSCol.Hon).Value.ToString <> "" Then
-                            If Not fakturert Then
-                                row.Cells(SSCol.s).Value = LoadResString(4085)
-                            Else
-                                row.Cells(SSCol.s).Value = LoadResString(4086)
-                            End If
-                        End If
-                    Else
-                        If kode >= 24000 Or (kode >= 1000 And kode < 4000) Or kode = 7501 Or kode = 7500 Then
-                            If Not fakturert Then
-                                row.Cells(SSCol.s).Value = LoadResString(4085)
-                            Else
-                                row.Cells(SSCol.s).Value = LoadResString(4086)
-                            End If
-                        End If
-                    End If
-                    ' The totals are form fields and are not reset here, so every row added in one
-                    ' pass accumulates.
-                    fRMTotSaldo = fRMTotSaldo + HonorarValue
-                    Select Case OpusLang
-                        Case 0
-                            'Kun det offisielle norske oppgjøret som kommer opp som saldo til pasienten.
-                            If Not Ded1Value = "" Then
-                                totalFK1 = totalFK1 + FK1Value
-                                totalFK2 = totalFK2 + FK3Value
-                                totalFK3 = totalFK3 + FK2Value
-                            End If
-                        Case 2
-                            totalFK1 = totalFK1 + FK1Value
-                            totalFK2 = totalFK2 + FK3Value
-                        Case 3
-                            totalFK1 = totalFK1 + FK1Value
-                        Case 4
-                            If kode <> 22000 Then
-                                totalFK1 = totalFK1 + FK1Value
-                                totalFK2 = totalFK2 + FK3Value
-                                totalFK3 = totalFK3 + FK2Value
-                            End If
-                    End Select
-                    If objWkr.KjOrt AndAlso objPas.JType Then
-                        If kode = 2200 Or kode = 2300 Or kode = 2100 Or kode = 2000 Then
-                            kjInnBet = kjInnBet + HonorarValue
-                        End If
-                        If OpusLang = 0 Then
-                            If (kode <> 32000) And (kode <> 32001) Then
-                                If (Not FK1Value = 0) And (Ded2Value = "7") Then
-                                    kjOppgjor = kjOppgjor + FK1Value
-                                ElseIf Not FK2Value = 0 And Ded2Value = "7" Then
-                                    kjOppgjor = kjOppgjor + FK1Value
-                                End If
-                            End If
-                        End If
-                    End If
-                    ' Only rows of the current business pubCID count toward the treatment balance.
-                    ' The overall total takes every done row.
-                    If reskontroId = pubCID Then
-                        fRMBehSaldo = fRMBehSaldo + HonorarValue
-                    End If
-                    ' The labels are rewritten on every row, so after the last row they show the
-                    ' final totals.
-                    lSum.Text = VB6.Format(fRMTotSaldo, "Fixed")
-                    lBehSum.Text = VB6.Format(fRMBehSaldo, "Fixed")
-                    Select Case OpusLang
-                        Case 0
-                            lblPatAvgSum.Text = VB6.Format(fRMBehSaldo - totalFK1, "Fixed")
-                            lblFKArvodeSum.Text = VB6.Format(totalFK1, "Fixed")
-
-                        Case 2
-                            lblPatAvgSum.Text = VB6.Format(fRMBehSaldo - totalFK1, "Fixed")
-                            lblFKArvodeSum.Text = VB6.Format(totalFK1, "Fixed")
-                            lblKarensVal.Text = VB6.Format(totalFK2, "Fixed")
-                        Case 3
-                            lblPatAvgSum.Text = VB6.Format(fRMBehSaldo - totalFK1, "Fixed")
-                            lblFKArvodeSum.Text = VB6.Format(totalFK1, "Fixed")
-                        Case 4
-                            lblPatAvgSum.Text = VB6.Format(fRMBehSaldo - totalFK1, "Fixed")
-                            lblFKArvodeSum.Text = VB6.Format(totalFK1, "Fixed")
-                    End Select
-
-                ElseIf (oTekst = "P" Or oTekst = "STP" Or oTekst = "PSP") Then
-                    Select Case OpusLang
-                        Case 0
-                            If DataKonv.IkkeNull(objJr.rs.Fields("Debitering").Value) <> "" Then
-                                totalFK1 = totalFK1 + FK1Value
-                                totalFK2 = totalFK2 + FK3Value
-                                totalFK3 = totalFK3 + FK2Value
-                            End If
-                            fRMOverslag = fRMOverslag + DataKonv.IkkeNullTall(objJr.rs.Fields("Hon").Value)
-                            lblFKArvodeSum.Text = VB6.Format(totalFK1, "Fixed")
-                            lblPatAvgSum.Text = VB6.Format(fRMOverslag - totalFK1, "Fixed")
-
-                            lSum.Text = VB6.Format(fRMOverslag, "Fixed")
-                        Case 1
-                            fRMOverslag = fRMOverslag + HonorarValue
-                            lSum.Text = VB6.Format(fRMOverslag, "Fixed")
-                        Case 2
-                            If ((kode >= 24000 Or (kode >= 1000 And kode < 4000) _
-                                    Or kode = 7501 Or kode = 7500) _
-                                    AndAlso kode <> 29392) Then
-                                If Not fakturert Then
-                                    row.Cells(SSCol.s).Value = LoadResString(4085)
-                                Else
-                                    row.Cells(SSCol.s).Value = LoadResString(4086)
-                                End If
-                            End If
-                            fRMTotSaldo = fRMTotSaldo + HonorarValue
-                            totalFK1 = totalFK1 + FK1Value
-                            totalFK2 = totalFK2 + FK3Value
-                            If objWkr.KjOrt AndAlso objPas.JType Then
-                                If kode = 2200 Or kode = 2300 Or kode = 2100 Or kode = 2000 Then
-                                    kjInnBet = kjInnBet + HonorarValue
-                                End If
-                            End If
-                            If reskontroId = pubCID Then
-                                fRMBehSaldo = fRMBehSaldo + HonorarValue
-                            End If
-                            lSum.Text = VB6.Format(fRMTotSaldo, "Fixed")
-                            lBehSum.Text = VB6.Format(fRMBehSaldo, "Fixed")
-                            lblPatAvgSum.Text = VB6.Format(fRMBehSaldo - totalFK1, "Fixed")
-                            lblFKArvodeSum.Text = VB6.Format(totalFK1, "Fixed")
-                            lblKarensVal.Text = VB6.Format(totalFK2, "Fixed")
-                            fRMOverslag = fRMOverslag + HonorarValue
-                            lSum.Text = VB6.Format(fRMOverslag, "Fixed")
-                        Case 4
-                            totalFK1 = totalFK1 + FK1Value
-                            totalFK2 = totalFK2 + FK3Value
-                            totalFK3 = totalFK3 + FK2Value
-                            fRMOverslag = fRMOverslag + DataKonv.IkkeNullTall(objJr.rs.Fields("Hon").Value)
-                            lblFKArvodeSum.Text = VB6.Format(totalFK1, "Fixed")
-                            lblPatAvgSum.Text = VB6.Format(fRMOverslag - totalFK1, "Fixed")
-
-                            lSum.Text = VB6.Format(fRMOverslag, "Fixed")
-                        Case Else
-                            fRMOverslag = fRMOverslag + HonorarValue
-                            lSum.Text = VB6.Format(fRMOverslag, "Fixed")
-                    End Select
-                End If
-            End If
-            row.Cells(SSCol.Kode).Value = CType(kode, String)
-
-            If SBIDValue <> 0 Then
-                row.Cells(SSCol.SIG).Value = FinnInitialer(SBIDValue)
-            End If
-
-            ' Date.MinValue is treated as "not signed"; only then are the student's initials
-            ' omitted.
-            If StudentSignedTs <> Date.MinValue Then
-                row.Cells(SSCol.StudentOK).Value = FinnInitialer(studentActorId)
-            End If
-
-            If objWkr.KjOrt AndAlso objPas.JType Then
-                If kode = 2200 Or kode = 2300 Or kode = 2100 Or kode = 2000 Then
-                    kjBetBel.Text = VB6.Format(kjInnBet * -1, "Fixed")
-                End If
-                If OpusLang = 0 Then
-                    If kjOppgjor <> 0 Then
-                        kjOppgjBel.Text = VB6.Format(kjOppgjor, "Fixed")
-                    End If
-                End If
-            End If
-
-            ' The date turns blue when the treatment date falls on another day than the row date.
-            ' The second test compares the "G" texts as strings, not as dates.
-            If (behDato > Date.MinValue And behDato.ToShortDateString <> dato.ToShortDateString) Or (behDato.ToString("G") > dato.ToString("G")) Then
-
-                row.Cells(SSCol.Dato).Style.ForeColor = Color.Blue
-                If mod_Tekniker.BNum(objJr.rs.Fields("Fordeling").Value) > 0 Then
-                    row.Cells(SSCol.Dato).ToolTipText = dato.ToString("G") & "  -  " & LoadResString("ResText_TreatmentDate") & ": " & behDato.ToString("G") & " - " & GetString("ResText_Insurancelist", "Insurancelist", False) & ": " & mod_Tekniker.BNum(objJr.rs.Fields("InsuranceSystem").Value)
-                Else
-                    row.Cells(SSCol.Dato).ToolTipText = dato.ToString("G") & "  -  " & LoadResString("ResText_TreatmentDate") & ": " & behDato.ToString("G")
-                End If
-
-            End If
-
-            ' The HELFO bill status is shown only for this contact code on 22000 rows that are not
-            ' rolled back and belong to an EDI invoice. It overwrites any technician amount in
-            ' that cell.
-            If objPas.Code1 = -32000 AndAlso (kode = 22000) AndAlso Not RolledBackRecord(CInt(objJr.rs.Fields("ID").Value), Nothing) _
-             AndAlso SjekkFakturaEDI(CLng(objJr.rs.Fields("FaktID").Value)) Then
-                Dim helfo As New OPUS.GalbemexLink.cls_HELFO(AdoCon, pubCID, pubWID)
-                Dim helfoStatus As Integer = helfo.SjekkRegningStatus(CLng(objJr.rs.Fields("FaktID").Value), 0)
-                Select Case helfoStatus
-                    Case 1
-                        row.Cells(SSCol.Technical).Value = "OK"
-                    Case -1
-                        row.Cells(SSCol.Technical).Value = "Sendt"
-                    Case 3
-                        row.Cells(SSCol.Technical).Value = "Feil"
-                    Case 2
-                        row.Cells(SSCol.Technical).Value = "Avvist"
-                    Case 0
-                        row.Cells(SSCol.Technical).Value = ""
-                End Select
-            End If
-
-            ' Only the first matching rule colours the row. These colours replace the TR response
-            ' colour set near the top.
-            If DataKonv.IkkeNullTall(kode) = 22150 Then
-                row.DefaultCellStyle.BackColor = System.Drawing.Color.Khaki
-            ElseIf DataKonv.IkkeNullTall(kode) = 22806 Or _
-                    DataKonv.IkkeNullTall(kode) = 22805 Or _
-                    DataKonv.IkkeNullTall(kode) = 22803 Or _
-                    DataKonv.IkkeNullTall(kode) = 22802 Or _
-                    DataKonv.IkkeNullTall(kode) = 22801 Or _
-                    DataKonv.IkkeNullTall(kode) = 22800 Then
-
-                row.DefaultCellStyle.BackColor = Color.BurlyWood
-
-            ElseIf IsPrintoutRecord(DataKonv.IkkeNullTall(kode), objPas.ContactType, codeY) Then
-                row.DefaultCellStyle.BackColor = Color.Lime
-                If DataKonv.IkkeNullTall(kode) = 22200 Then
-                    If codeX = 2 Then
-                        row.DefaultCellStyle.BackColor = EPrescriptionBackgroundColor_NIB_FIB
-                    Else
-                        row.DefaultCellStyle.BackColor = EPrescriptionBackgroundColor
-                    End If
-                End If
-            ElseIf ((kode = 32001 Or (kode = 32010 And codeX = -2)) And Not (objPas.ContactType = -32000)) Then
-                If OpusLang = 0 Or OpusLang = 4 Then
-
-                    row.DefaultCellStyle.BackColor = Color.Magenta
-
-                Else
-                    row.DefaultCellStyle.BackColor = Color.Lime
-                End If
-            ElseIf ((kode = 32000 Or kode = 1300 Or kode = 4000) And Not (objPas.ContactType = -32000)) Then
-                row.DefaultCellStyle.BackColor = Color.Magenta
-            ElseIf kode = 2000 Or kode = 2100 Or kode = 2200 Or kode = 2300 Then
-                row.DefaultCellStyle.BackColor = Color.Cyan
-            ElseIf kode = 24000 Or kode = 4000 Or kode = 1300 Then
-                row.DefaultCellStyle.BackColor = Color.LightPink
-            ElseIf kode <= 0 Then
-                row.DefaultCellStyle.BackColor = Color.Yellow
-            ElseIf kode = 21001 Then
-                row.DefaultCellStyle.ForeColor = System.Drawing.Color.Red
-            ElseIf kode = 21002 Then
-                row.DefaultCellStyle.ForeColor = System.Drawing.Color.Red
-            End If
-
-            ' A student's row is blue until signed, green once signed, and black once a teacher
-            ' approved it. The later check wins.
-            If studentActorId <> 0 Then
-                Dim savedForeColor As Color = row.DefaultCellStyle.ForeColor
-                row.Cells(SSCol.StudentActorID).Value = GetProviderNo(studentActorId)
-                row.Cells(SSCol.StudentActorID).ToolTipText = OpusGlobal.Instance().DSControlFiller.GetEmployeeDisplayedNameByLicenseID(studentActorId)
-                row.DefaultCellStyle.ForeColor = Color.Blue
-                If StudentSignedTs <> Date.MinValue Then
-                    row.DefaultCellStyle.ForeColor = Color.Green
-                    row.Cells(SSCol.StudentActorID).ToolTipText &= System.Environment.NewLine & "Färdig:" & StudentSignedTs.ToString()
-                End If
-                If TeacherApprovedTs <> Date.MinValue Then
-                    row.DefaultCellStyle.ForeColor = Color.Black
-                    row.Cells(SSCol.StudentActorID).ToolTipText &= System.Environment.NewLine & "Godkänd:" & TeacherApprovedTs.ToString()
-                End If
-                ' When the student is not the provider, the fore colour set before the student
-                ' rules comes back. The student cell and tooltip stay filled.
-                If studentActorId <> brukerId Then
-                    'students practice for its own teacher, of is a study lab, estetic case
-                    row.DefaultCellStyle.ForeColor = savedForeColor
-                End If
-
-            End If
-
-            ' Hidden rows never reach the list, but their chart changes above remain.
-            rows.Add(row)
-        End If
-    End Sub
-
-    ' From Journal.12.vb; waits for: 'JusterHori' is not declared. It may be inaccessible due to its protection level.
-    ''' <summary>
-    ''' True switches the grid to company view and False back to patient view. Most buttons below
-    ''' follow iJaNei_, so they show only in patient view.
-    ''' </summary>
-    Private Sub HideFieldsForCompany(ByRef bTemp As Boolean)
-        Dim iJaNei As Boolean = bTemp
-        Dim iJaNei_ As Boolean = Not bTemp
-        If bTemp Then
-            'Denne setter bredden på feltene og/eller om det er synlig.
-            If bUseJusterHori Then
-                ' The payment and insurance columns get zero width as well as being hidden, so
-                ' they take up no room in company view. JusterHori in the other branch lays the
-                ' columns out again.
-                Me.DV.Columns(JOURNAL1.SSCol.PaymentDivision).Width = 0
-                Me.DV.Columns(JOURNAL1.SSCol.PaymentDivision).Visible = False
-                Me.DV.Columns(JOURNAL1.SSCol.InsuranceRequest).Width = 0
-                Me.DV.Columns(JOURNAL1.SSCol.InsuranceRequest).Visible = False
-                Me.DV.Columns(JOURNAL1.SSCol.InsuranceClaim).Width = 0
-                Me.DV.Columns(JOURNAL1.SSCol.InsuranceClaim).Visible = False
-                Me.DV.Columns(JOURNAL1.SSCol.Insurance1).Width = 0
-                Me.DV.Columns(JOURNAL1.SSCol.Insurance1).Visible = False
-                Me.DV.Columns(JOURNAL1.SSCol.Insurance2).Width = 0
-                Me.DV.Columns(JOURNAL1.SSCol.Insurance2).Visible = False
-                Me.DV.Columns(JOURNAL1.SSCol.PatPayAmount).Width = 0
-                Me.DV.Columns(JOURNAL1.SSCol.PatPayAmount).Visible = False
-                Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            End If
-            Me.SplitContainer1.Height = Me.ClientRectangle.Height - Me.SplitContainer1.Top - _pic_2.Height
-            Me.cmdStart(3).Visible = iJaNei
-
-            ' The company-view label text depends on both the contact type and the language. For
-            ' languages 0 and 4 the label is hidden, and other languages get resource 4081
-            ' instead.
-            If (objPas.ContactType = -32000) Then
-                If (OpusLang = 0) Or (OpusLang = 4) Then
-                    Me.lblPatAvg.Visible = iJaNei_
-                    Me.lblPatAvgSum.Visible = iJaNei_
-                Else
-                    Me.lblPatAvg.Text = LoadResString(4081)
-                End If
-            Else
-                Me.lblPatAvg.Visible = iJaNei_
-                Me.lblPatAvgSum.Visible = iJaNei_
-            End If
-            'Sett knappene på venstre side
-            SettKnapper(6)
-        Else
-            If bUseJusterHori Then
-                JusterHori()
-                Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            End If
-            Select Case OpusLang
-                Case 0
-                    Me.lblPatAvg.Text = "Pasient"
-                Case 4
-                    Me.lblPatAvg.Text = "Sjúkl."
-                Case Else
-                    Me.lblPatAvg.Text = LoadResString(3978) 'Pasient
-            End Select
-            Me.lblPatAvg.Visible = True
-            Me.lblPatAvgSum.Visible = True
-            'Sett knappene på venstre side
-            If iVenstreKnapp = 0 Or iVenstreKnapp = 6 Then
-                SettKnapper(5)
-            Else
-                SettKnapper(iVenstreKnapp)
-            End If
-        End If
-        Me.cmdStart(0).Visible = iJaNei_ 'Nytt :-)
-        Me.cmdStart(1).Visible = iJaNei_ 'Ny post
-        ' The imaging button shows only in patient view and only when Dimaxis or VisiQuick imaging
-        ' is on, or when the first X-ray link is link type 10.
-        Me.PicDxStart.Visible = iJaNei_ And (bDimaxisImaging OrElse bVisiQuickImaging OrElse modDigitalNorrador.GlbXRayLink(0).Name = modDigitalNorrador.XRayLinkName(10)) 'Dimaxis imaging?
-        If bVisiQuickImaging Then
-            Me.cmdStart(71).Visible = False
-            Me.cmdStart(72).Visible = False
-            Me.cmdStart(73).Visible = False
-            Me.cmdStart(74).Visible = False
-            Me.cmdStart(75).Visible = False
-        End If
-        ' If both the worker and the patient have KjOrt set, the flash button stays disabled in
-        ' either view.
-        If objWkr.KjOrt And objPas.KjOrt Then
-            flashButton.Enabled = False
-        Else
-            flashButton.Enabled = iJaNei_
-        End If
-
-        Me.StatusButton.Visible = iJaNei_
-        If OpusGlobal.Instance().App.MinorType = OPUS.Main.MinorApplicationType.Student_Dental Then Me.StudentButton.Visible = iJaNei_
-        Me.DentalSurgeonButton.Visible = iJaNei_
-
-        ' rydd opp i synligheten til knappene i midterste button bar
-        Dim bPsychologistMode As Boolean = objWkr.Psychologist
-        Me.FindingsButton.Visible = iJaNei_ And spesialistModus
-        Me.DiagnosisButton.Visible = iJaNei_
-        Me.TherapyButton.Visible = iJaNei_ And spesialistModus
-        Me.PlannedButton.Visible = iJaNei_
-        Me.CompletedButton.Visible = iJaNei_
-        ' The psychologist buttons show only for a psychologist worker, and even then only in
-        ' patient view.
-        Me.btnPsychologistDiagnose.Visible = If(bPsychologistMode, iJaNei_, False)
-        Me.btnPsychologistPlanned.Visible = If(bPsychologistMode, iJaNei_, False)
-        Me.btnPsychologistCompleted.Visible = If(bPsychologistMode, iJaNei_, False)
-        Me.AdminButton.Visible = iJaNei_
-        Me.mtFilterButton.Visible = iJaNei_
-        ' Permissions are checked only while the psychologist buttons are visible. In company view
-        ' their Enabled state is left as it was.
-        If bPsychologistMode AndAlso iJaNei_ Then
-            btnPsychologistDiagnose.Enabled = PermissionProvider.HasAccess(OpusGlobal.Instance().Permission, OPUS.Main.Entity.Patient_Psychology_Diagnosis, OPUS.Main.Permission.Execute)
-            btnPsychologistPlanned.Enabled = PermissionProvider.HasAccess(OpusGlobal.Instance().Permission, OPUS.Main.Entity.Patient_Psychology_Planned_Treatment, OPUS.Main.Permission.Execute)
-            btnPsychologistCompleted.Enabled = PermissionProvider.HasAccess(OpusGlobal.Instance().Permission, OPUS.Main.Entity.Patient_Psychology_Completed_Treatment, OPUS.Main.Permission.Execute)
-        End If
-        ' When switching to company view, every toggle is unchecked and the status marker is
-        ' cleared. This stops a filter staying active behind buttons that are now hidden.
-        If Not iJaNei_ Then
-            Me.StatusButton.Checked = False
-            If OpusGlobal.Instance().App.MinorType = OPUS.Main.MinorApplicationType.Student_Dental Then Me.StudentButton.Checked = False
-            ActivateDentalSurgeonMode(False)
-            Me.FindingsButton.Checked = False
-            Me.DiagnosisButton.Checked = False
-            Me.TherapyButton.Checked = False
-            Me.PlannedButton.Checked = False
-            Me.CompletedButton.Checked = False
-            Me.btnPsychologistDiagnose.Checked = False
-            Me.btnPsychologistPlanned.Checked = False
-            Me.btnPsychologistCompleted.Checked = False
-            Me.AdminButton.Checked = False
-            Me.mtFilterButton.Checked = False
-            ' &H8000000F is an OLE system-colour value, so the status control goes back to a
-            ' system colour instead of a fixed RGB.
-            Status1.MtBackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
-            Status1.MtTag = ""
-        End If
-        ' Filters are reset before ShowFilters runs, so ShowFilters decides the frame's visibility
-        ' from the cleared state.
-        ResetFilters() 'nullstiller filterene
-        ShowFilters(True) 'sjekker om filter frame skal være synlig eller ikke
-        'Viser navn på hvilken gruppe som er i visning
-        Me.gruppeVisning = ""
-        Me.cmdStart(6).Visible = iJaNei_ ' Filter
-        If iJaNei_ And GlbCtakt Then 'SMS-knapp
-            Me.cmdStart(8).Visible = True 'SMS-knapp
-        Else
-            Me.cmdStart(8).Visible = False 'SMS-knapp
-        End If
-        If iJaNei_ And GlbLanvivio Then 'Patienttjener
-            Me.cmdLANVIVIO.Visible = True
-            ' The patient-service button is placed 46 pixels to the right of the perio button.
-            Me.cmdLANVIVIO.Left = Me.cmdPerio.Left + 46
-        Else
-            Me.cmdLANVIVIO.Visible = False
-        End If
-        Me.divFilterButton.Enabled = iJaNei_ ' Avdeling
-        Me.cmdStart(9).Visible = iJaNei_ 'Utvid/reduser skjema
-        ' Button 10 is only hidden here, never shown. Its visibility in patient view is left to
-        ' other code.
-        If Not iJaNei_ Then 'hide send to norrador button
-            Me.cmdStart(10).Visible = False
-        End If
-        If bUseJusterHori Then colsButton.Enabled = iJaNei_
-        If bUseJusterHori Then cols2Button.Enabled = iJaNei_
-    End Sub
-
-    ' From Journal.12.vb; waits for: 'CodeOk' is not a member of 'EprescriptionErrorCode'.
-    Private Function GetEPrescriptionsInUse() As List(Of Prescription)
-        Dim ePrescriptionController As New BusinessLogic.Controllers.EprescriptionController(New Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter())
-        Dim response As ReadProductsInUseResponse
-
-        Try
-            ' Prescriptions are read only for an FM user when the FM API is available. Every other
-            ' path, including an exception thrown by the calls below, returns Nothing.
-            If OpusGlobal.Instance().ActiveUser.IsFMUser AndAlso ePrescriptionController.IsFMApiAvailable() Then
-                Dim extUserPassword As String = New BusinessLogic.Controllers.ExternalUserController().GetEncryptedPassword(OpusGlobal.Instance().ActiveUser.UserID)
-                Dim patientDR As DataRow = OpusGlobal.Instance.ActiveCustomer.drActor
-                Dim extUser As String = OpusGlobal.Instance().ActiveUser.UserName
-                Dim fmOrg As FMOrganization = New Helper.EPrescriptionNorwayFMHelper().GetFMOrganization()
-                response = ePrescriptionController.ReadPrescriptionsInUse(patientDR, extUser, extUserPassword, fmOrg.HerId)
-                Select Case response.ReturnCode
-                    Case EprescriptionErrorCode.CodeOk
-                        Return response.Prescriptions
-                    ' A missing FM library is not shown to the user. The method just returns
-                    ' Nothing.
-                    Case EprescriptionErrorCode.FMLibNotFound
-                        'do nothing
-                    Case Else
-                        UserMessage.ShowError(BusinessLogic.Helpers.EprescriptionEnumToString.EprescriptionErrorCodeToString(response.ReturnCode, extUser))
-                End Select
-                Return Nothing
-            End If
-        Catch ex As Exception
-        End Try
-
-        Return Nothing
-    End Function
-    ' From Journal.12.vb; waits for: 'CreateNewFromAuto' is not a member of 'RemittanceFormModesEnum'.
+    ' From Journal.12.vb; waits for: 'ENUM_SSN_VALIDATION' is not declared. It may be inaccessible due to its protection level.
     Private Sub ShowRemittanceHalsonet()
         Dim obj As New OpenRemittanceEventArgs
         obj.Mode = BusinessLogic.Enums.RemittanceFormModesEnum.CreateNewFromAuto
@@ -1743,7 +165,7 @@ Partial Public Class Journal
         End If
     End Sub
 
-    ' From Journal.12.vb; waits for: 'MultipleRemittancesResponse' is not a member of 'RemittanceResponseFormModesEnum'.
+    ' From Journal.12.vb; waits for: 'GetIdOfLastRemittanceReceived' is not a member of 'RemittanceResponseController'.
     Private Sub ShowRemittanceResponse(Optional ByVal recordId As Integer = -1, Optional ByVal clinicId As Integer = -1)
         Dim obj As New OpenRemittanceResponseEventArgs
         obj.Mode = BusinessLogic.Enums.RemittanceResponseFormModesEnum.MultipleRemittancesResponse
@@ -1861,149 +283,7 @@ Partial Public Class Journal
         End If
     End Sub
 
-    ' From Journal.12.vb; waits for: 'ResponseIsSentInBolk' is not a member of 'DialogueStatusEnum'.
-    Private Sub ShowElectronicDialogue()
-        Dim recordId As Integer
-
-        recordId = CType(objJr.rs.Fields("ID").Value, Integer)
-
-        Dim dialogueCtrl As New BusinessLogic.Controllers.DialogueController()
-        Dim msg As Dialogue = dialogueCtrl.GetDialogueByRecordId(recordId)
-
-        Dim openDialogueArgs As New BusinessLogic.EventArg.OpenView.OpenDialogueEventArgs()
-        ' Replies sent in bulk open in the sent-in view, and all others open in the normal message
-        ' view.
-        If msg.DialogueStatus = BusinessLogic.Enums.DialogueStatusEnum.ResponseIsSentInBolk Then
-            openDialogueArgs.Mode = BusinessLogic.Enums.DialogueFormModesEnum.SentInMessagesView
-        Else
-            openDialogueArgs.Mode = BusinessLogic.Enums.DialogueFormModesEnum.MessagesView
-        End If
-        openDialogueArgs.RefToParentGUID = msg.MessageGUID
-        openDialogueArgs.Type = msg.MessageType
-
-        ' The e-prescription check and the cave and prescription texts apply only in Norway. The
-        ' texts are fetched even when UseFM is off, through the SFM helper. Dialogues are checked
-        ' with the Remittance draft type.
-        If OpusGlobal.Instance().App.Country = OPUS.Main.OpusCountry.Norge Then
-            If BusinessLogic.Const.General.UseFM Then
-                Dim prescriptions = GetEPrescriptions()
-
-                If Not CanContinueWithRemittanceOrRemittanceResponse(prescriptions, EPrescriptionDraftTypeMessage.Remittance) Then
-                    Exit Sub
-                End If
-            End If
-
-            openDialogueArgs.FmCaveText = GetFmCaveText()
-            openDialogueArgs.FmPrescriptionText = GetFmPrescriptionText()
-            openDialogueArgs.OpenedFromJournal = True
-
-        End If
-
-        MessageBroker.Instance.PostMessage(Me, openDialogueArgs, MessageQueues.Default)
-    End Sub
-
-    ' From Journal.14.vb; waits for: 'DeleteFileHandlingPermanently' is not a member of 'AuditEvent'.
-    Private Sub FileDeleted(ByVal eventSender As Object, ByVal eventArgs As FileChangeEventArgs)
-        UserMessage.ShowInformation(String.Format(OPUS.BusinessLogic.Properties.Resources.FileControllerFileDeleted, eventArgs.FileData.FileTitle))
-        Dim event_Renamed As Main.AuditEvent
-        Dim strText As String
-
-        ' Permanent and ordinary deletions get different audit events so the trail can tell them
-        ' apart.
-        If eventArgs.PermanentDelete Then
-            event_Renamed = Main.AuditEvent.DeleteFileHandlingPermanently
-            strText = "Delete file item permanently " & eventArgs.FileData.FileTitle
-        Else
-            event_Renamed = Main.AuditEvent.DeleteFileHandling
-            strText = "Delete file item " & eventArgs.FileData.FileTitle
-        End If
-        Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, _
-                        clsAudit.AuditTable.NoTable, eventArgs.FileData.DentalRecordID, 0, _
-                        OPUS.Original.clsAudit.AuditType.NoType, event_Renamed, _
-                        clsAudit.AuditSeverity.Medium, strText, False)
-
-        ' A second audit record is written only when the deletion bypassed the usual rule with a
-        ' reason.
-        If eventArgs.HasBypassReason Then
-            event_Renamed = Main.AuditEvent.DeleteFileHandlingReason
-            strText = String.Format("{0}: {1}", OPUS.UI.Main.Properties.Resources.frmPatientBase_Reason, eventArgs.ReasonText)
-            ' Keeps the reason audit text at 255 characters at most.
-            If strText.Length > 255 Then
-                strText = strText.Substring(0, 255)
-            End If
-            Audit.AddRecord(UpgradeSupport.pubWID, UpgradeSupport.pubCID, UpgradeSupport.GLBPID, _
-                    clsAudit.AuditTable.NoTable, eventArgs.FileData.DentalRecordID, 0, _
-                    OPUS.Original.clsAudit.AuditType.NoType, event_Renamed, _
-                    clsAudit.AuditSeverity.Medium, strText, False)
-        End If
-    End Sub
-
-    ' From Journal.14.vb; waits for: 'ReportText' is not a member of 'MinorApplicationType'.
-    Private Sub mnuRecall_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Try
-            Dim ds_temp As DataSet
-            ' Company-specific texts are read for the active business; otherwise business 0
-            ' supplies the shared texts. Report text ID 460 is used in both cases.
-            If OpusGlobal.Instance.ActiveBusiness.UseCompanySpecificReportTexts OrElse (OpusGlobal.Instance.App.MinorType = OPUS.Main.MinorApplicationType.ReportText AndAlso UpgradeSupport.OpusLang = 0) Then
-                ds_temp = OpusGlobal.Instance.MainWebService.GetReportTexts(OpusGlobal.Instance.ActiveBusiness.BLID, 460)
-            Else
-                ds_temp = OpusGlobal.Instance.MainWebService.GetReportTexts(0, 460)
-            End If
-
-            ' With no text rows nothing is printed or recorded, whichever answer the user gives.
-            If ds_temp.Tables("rptTekster").Rows.Count < 1 Then
-                If UserMessage.ShowQuestion(Me, ProjectResources.frmPrintRecallCardFromJournal_errMess) = System.Windows.Forms.DialogResult.Yes Then
-                    Exit Sub
-                End If
-            Else
-                Dim patientName As String
-                patientName = OpusGlobal.Instance.ActiveCustomer.DisplayedName
-                Dim response As DialogResult
-                response = UserMessage.ShowQuestion(Me, String.Format(ProjectResources.frmJournalRecallConfirmation, patientName))
-                If response = Windows.Forms.DialogResult.Yes Then
-
-                    Dim args As New OpenRecallFromJournalEventArgs
-                    Dim strHeader As String
-                    Dim strText As String
-
-
-                    ' Only the first text row supplies the header and message.
-                    strHeader = NotDBNullString(ds_temp.Tables("rptTekster").Rows(0).Item("Overskrift"))
-                    strText = NotDBNullString(ds_temp.Tables("rptTekster").Rows(0).Item("Tekst"))
-                    args.ds = ds_temp
-                    args.dataMember = "rptTekster"
-                    args.postageLetter = False
-                    args.postagePaid = False
-                    args.headerText = strHeader
-                    args.messageText = strText
-
-                    MessageBroker.Instance.PostMessage(Me, args)
-
-                    ' After the recall print request is posted, an entry with code 22602 and
-                    ' status "U" is added to the patient record, stamped with today's date.
-                    Dim dataRecord As OPUS.Data.Main.DataRecord = New OPUS.Data.Main.DataRecord
-                    dataRecord = New OPUS.Data.Main.DataRecord
-                    dataRecord.Code = 22602
-                    dataRecord.CodeX = Nothing
-                    dataRecord.Status = "U"
-                    dataRecord.BusinessLicenseID = OpusGlobal.Instance.ActiveBusiness.BLID
-                    dataRecord.CustomerID = OpusGlobal.Instance.ActiveCustomer.ActorID
-                    dataRecord.EmployeeLicenseID = OpusGlobal.Instance.ActiveEmployee.ELID
-                    dataRecord.RecordText = ProjectResources.strJournalRecallRow + " " + Today.ToShortDateString
-                    dataRecord.Invoiced = False
-                    dataRecord.Amount = Nothing
-                    Dim dataSet_temp As New DataSet
-                    OpusGlobal.Instance.InsertRecord(Me, dataRecord)
-                    OpusGlobal.Instance.DoRefreshDentalForms(Nothing)
-                End If
-            End If
-
-        Catch ex As Exception
-            Throw ex
-        End Try
-    End Sub
-
-    ' From Journal.14.vb; waits for: 'Administrate' is not a member of 'Permission'.
+    ' From Journal.14.vb; waits for: Overload resolution failed because no 'New' is accessible.
     Private Sub FilesColPopup_GeneralJournalRecord()
 
         Dim selectionIsViewable As Boolean = False
@@ -2115,132 +395,7 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From Journal.14.vb; waits for: 'Administrate' is not a member of 'Permission'.
-    Private Sub EPrescriptionColPopup()
-        Try
-            Dim agent As New HealthCareAgent
-            ' The personal number is passed without dashes.
-            agent.PersonalNumber = OpusGlobal.Instance.ActiveEmployee.DisplayedPersonalNo.Replace("-", "")
-
-
-            Dim userHasWriteAccess As Boolean = OpusGlobal.Instance.Permission.HasAccess(Main.Entity.EPrecription, Main.Permission.Administrate)
-            ' Three slots; only the first two are filled here.
-            Dim serviceParameters(2) As Object
-            serviceParameters(0) = ExternalServiceTypeID.EPrecription
-            serviceParameters(1) = agent
-            mnuEreceptHandler = externalServiceController.GetContextMenu(serviceParameters, userHasWriteAccess)
-            ' The controller may return no menu, in which case nothing is shown.
-            If (Not mnuEreceptHandler Is Nothing) Then
-                mnuEreceptHandler.Show(Me, PointToClient(New Point(System.Windows.Forms.Control.MousePosition.X, System.Windows.Forms.Control.MousePosition.Y)))
-            End If
-        Catch ex As Exception
-            ' Errors are only written to the console; the user sees nothing.
-            Console.WriteLine(ex.Message)
-        End Try
-        System.Windows.Forms.Application.DoEvents()
-    End Sub
-
-    ' From Journal.15.vb; waits for: 'TraumeUsesLHPR' is not a member of 'RecordSettings'.
-    Private Sub cmdDiag_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdDiag7.MouseDown, cmdDiag6.MouseDown, cmdDiag5.MouseDown, cmdDiag4.MouseDown, cmdDiag3.MouseDown, cmdDiag2.MouseDown, cmdDiag16.MouseDown, cmdDiag15.MouseDown, cmdDiag14.MouseDown, cmdDiag13.MouseDown, cmdDiag12.MouseDown, cmdDiag11.MouseDown, cmdDiag10.MouseDown, cmdDiag9.MouseDown, cmdDiag8.MouseDown, cmdDiag1.MouseDown
-        Dim TempForm As Form
-        Try
-            ' This is reset to 0 before every diagnosis click. UtfM_Click is the only place shown
-            ' that sets it to 1.
-            GLBLong = 0
-            Dim TailtUpdate As Boolean = True
-            ' The buttons are told apart by their Name string, so renaming a button in the
-            ' designer makes its click match no case: no journal line is added, but the refresh
-            ' below still runs.
-            Select Case eventSender.Name
-                Case "cmdDiag1"
-                    InitNyJrLn(12600, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag2"
-                    InitNyJrLn(12200, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag3"
-                    InitNyJrLn(12300, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag4"
-                    InitNyJrLn(12500, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag5"
-                    InitNyJrLn(10400, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag6"
-                    InitNyJrLn(25500, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag7"
-                    InitNyJrLn(12400, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag8"
-                    ' When the record setting is on, trauma goes through Start_Traume with 12101
-                    ' instead of a plain 12100 line. _recordSettings must be set before this
-                    ' button is clicked, or the failure ends up in HandleError.
-                    If Not _recordSettings.Item(OPUS.Main.RecordSettings.TraumeUsesLHPR).ValueToBool() Then
-                        InitNyJrLn(12100, 0, False, 0, Nothing, 0, 1, Nothing)
-                    Else
-                        Start_Traume(12101)
-                    End If
-                Case "cmdDiag9"
-                    ' A right click on a tooth that is not yet chosen only selects that tooth and
-                    ' adds no line. `And` evaluates both sides, so ToothChoosen runs on every
-                    ' click of this button.
-                    If eventArgs.Button = System.Windows.Forms.MouseButtons.Right And Not JOURNAL1.ToothChoosen(10100) Then
-                        JOURNAL1.SetNewTooth(10100)
-                    Else
-                        InitNyJrLn(10100, 0, False, 0, Nothing, 0, 1, Nothing)
-                    End If
-                    ' Both 10100 and 10200 change the tooth layout, so the boxes are resized after
-                    ' either one.
-                    ResizeTeethBoxes()
-                Case "cmdDiag10"
-                    InitNyJrLn(10200, 0, False, 0, Nothing, 0, 1, Nothing)
-                    ResizeTeethBoxes()
-                Case "cmdDiag11"
-                    ' In graded caries mode, the caries line is not added here. The menu opens at
-                    ' the button's top-right corner, and its items add the line.
-                    If gradertKariesModus Then
-                        ' Nothing shown makes _mKaries_5 visible again, so after it is hidden for
-                        ' OpusLang 1 it stays hidden on later openings.
-                        If UpgradeSupport.OpusLang = 1 Then
-                            _mKaries_5.Visible = False
-                        End If
-                        KariesM.Show(cmdDiag11, New System.Drawing.Point(cmdDiag11.Width, 0))
-                        System.Windows.Forms.Application.DoEvents()
-                        ' Returning here skips the refresh loop. A refresh would happen before any
-                        ' caries grade had been chosen.
-                        Exit Sub
-                    Else
-                        InitNyJrLn(10000, 0, False, 0, Nothing, 0, 1, Nothing)
-                    End If
-                Case "cmdDiag12"
-                    InitNyJrLn(11000, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag13"
-                    InitNyJrLn(10500, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag14"
-                    InitNyJrLn(10600, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag15"
-                    InitNyJrLn(10300, 0, False, 0, Nothing, 0, 1, Nothing)
-                Case "cmdDiag16"
-                    InitNyJrLn(12000, 0, False, 0, Nothing, 0, 1, Nothing)
-            End Select
-            ' The body acts on this form, not on TempForm, so it runs once for every open form
-            ' named Journal. Forms that need Invoke are skipped.
-            For Each TempForm In System.Windows.Forms.Application.OpenForms
-                With TempForm
-                    If Not TempForm.InvokeRequired Then
-                        If TempForm.Name = "Journal" Then
-                            VisTenner()
-                            VelgFraBase(True, False)
-                            ' TailtUpdate is always True at this point, so open dental forms are
-                            ' refreshed after every diagnosis click that reaches the loop.
-                            If TailtUpdate Then OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
-                        End If
-                    End If
-                End With
-            Next
-        Catch myError As Exception
-            ' Errors are reported but not rethrown, so a failed line still leaves the mouse event
-            ' handled.
-            HandleError(myError)
-        End Try
-    End Sub
-
-    ' From Journal.16.vb; waits for (re-checked s7-b, the windows it opens and RecordSettings.DocAlertNyJrLn/ShowDocLineSepWin build now): 'EArchiveFunctions' is not a member of 'OPUS.UI.Main' (left out of 032). (Also: frmJrLinje's LoadForm and Lagre, which wait in frmJrLinje.Waiting.vb, and its private Tn; IsCombiSelectionSurfaceAndRoot, AddComboBoxToothItem, ExaminationFormType and PrintKelaSV3 stand nowhere; GetEPrescriptions (this piece, the e-prescription adapter of 021); PrintPerio (modPerio.Forms.vb).)
+    ' From Journal.16.vb; waits for: 'EArchiveFunctions' is not a member of 'OPUS.UI.Main'.
     Private Sub InitNyJrLn(ByVal HovedKode As Short, ByVal TilleggsKode As Short, ByVal arrSurfaceIndex() As Integer, Optional ByVal bVelgFraBase As Boolean = False, Optional ByVal CodeY As Short = 0, Optional ByVal TreatmentGUID As Guid = Nothing, Optional ByRef checkIfToothOrSurfaceSelectedForMacro As Byte = 0, _
                      Optional ByVal NumberOfTreatments As Integer = 1, _
                      Optional ByVal refDate As Date? = Nothing)
@@ -3104,506 +1259,6 @@ Partial Public Class Journal
         BusinessLogic.PerformanceLogger.Instance.FeatureEnded("InitNyJrLn")
     End Sub
 
-    ' From Journal.17.vb; waits for: 'TreatmentListTypeEnum' is not declared. It may be inaccessible due to its protection level.
-    Friend Sub TreatmentMakroSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.TreatmentMakroSelected
-        ' e(2) carries the display mode and e(0) the treatment group. Macros are offered only in
-        ' Maintenance or Planning mode.
-        If InCorrectDisplayModeForMacro(CType(e(2), DisplayMode)) = False Then
-            Return
-        End If
-
-        Dim macroController As MacroController = New MacroController
-        ' The codes are kept in a field so they are still available after this handler returns.
-        _macroCodes = e
-
-        Dim macroId As String = OpusGlobal.Instance().Setting.GetSetting(8001, CInt(TreatmentListTypeEnum.Present)).ToString()
-        Dim guidMacroID As Guid = Guid.Empty
-        ' A missing or unparseable setting leaves Guid.Empty, which is handled as "no treatment
-        ' list selected".
-        Guid.TryParse(macroId, guidMacroID)
-
-        If guidMacroID = Guid.Empty Then
-            UserMessage.ShowWarning(BusinessLogic.Properties.Resources.MacroController_NoTreatmentListSelected)
-            Return
-        End If
-
-        ctxMacro = macroController.GetContextMenu(guidMacroID, CType(_macroCodes(0), BusinessLogic.Enums.TreatmentGroupEnum), AddressOf macroMenu_Click)
-        ' The menu opens at the cursor, converted from screen to form coordinates.
-        ctxMacro.Show(Me, PointToClient(New Drawing.Point(Windows.Forms.Control.MousePosition.X, Windows.Forms.Control.MousePosition.Y)))
-
-    End Sub
-
-    ' From Journal.17.vb; waits for: 'Maintenance' is not a member of 'DisplayMode'.
-    Private Function InCorrectDisplayModeForMacro(ByVal mode As DisplayMode) As Boolean
-        Return mode = DisplayMode.Maintenance Or mode = DisplayMode.Planning
-    End Function
-
-    ' From Journal.17.vb; waits for: 'ToolStripButton1To4_Clicked' is not declared. It may be inaccessible due to its protection level.
-    Friend Sub OpenJournalInPlanningMode()
-        ' The button is checked first so the shared handler sees the checked state.
-        PlannedButton.Checked = True
-        ToolStripButton1To4_Clicked(PlannedButton, Nothing)
-    End Sub
-
-    ' From Journal.17.vb; waits for: Type 'SnomedCTStat' is not defined.
-    Private Function CreateTeeth() As Boolean
-        Dim ST As SnomedCTStat
-        Dim id As Integer
-        Dim rsStat As Jr
-        Dim i As Short
-
-        CreateTeeth = True
-
-        If objPas.Code1 >= 0 Then
-            Dim b_SkjultFinnes As Boolean = False
-            Dim b_SkjultFinnesIkkeForAlle As Boolean = False
-            Dim tenner(3) As Boolean
-
-            rsStat = New Jr
-            If rsStat.rs.ActiveConnection Is Nothing Then rsStat.rs.ActiveConnection = AdoCon
-            ' A keyset cursor lets RecordCount below return the real row count; a forward-only
-            ' cursor reports -1.
-            rsStat.rs.Open("Journal where PID = " & GLBPID, , ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
-
-            If rsStat.rs.EOF = False Then
-                While Not rsStat.rs.EOF
-                    'Hvis begge tekniker skjult ja er finnes
-                    If BNum(rsStat.rs.Fields("Kode").Value) = 10200 Or BNum(rsStat.rs.Fields("Kode").Value) = 10100 Or _
-                        (BNum(rsStat.rs.Fields("Kode").Value) = 10200 Or BNum(rsStat.rs.Fields("Kode").Value) = 10100) And BNum(rsStat.rs.Fields("Skjult").Value) = 1 Then
-                        b_SkjultFinnes = True
-                        ' The last row read for each of teeth 18, 28, 38 and 48 decides its flag.
-                        ' Code 10100 or 10200 clears it, and any other code sets it.
-                        Select Case BNum(rsStat.rs.Fields("Tann").Value)
-                            Case 18
-                                tenner(0) = False
-                            Case 28
-                                tenner(1) = False
-                            Case 38
-                                tenner(2) = False
-                            Case 48
-                                tenner(3) = False
-                        End Select
-                    Else
-                        b_SkjultFinnesIkkeForAlle = True
-                        Select Case BNum(rsStat.rs.Fields("Tann").Value)
-                            Case 18
-                                tenner(0) = True
-                            Case 28
-                                tenner(1) = True
-                            Case 38
-                                tenner(2) = True
-                            Case 48
-                                tenner(3) = True
-                        End Select
-                    End If
-                    rsStat.rs.MoveNext()
-                End While
-                ' The recordset is rewound after the scan. It stays open until the end of the
-                ' method.
-                rsStat.rs.MoveFirst()
-
-                ' This is True when every row has code 10100 or 10200, or when there are no rows
-                ' at all. It is False as soon as any other code exists.
-                If b_SkjultFinnes = True And b_SkjultFinnesIkkeForAlle = False Then
-                    _StatusButtonForPatient = True
-                ElseIf b_SkjultFinnes = True And b_SkjultFinnesIkkeForAlle = True Then
-                    _StatusButtonForPatient = False
-                ElseIf b_SkjultFinnes = False And b_SkjultFinnesIkkeForAlle = True Then
-                    _StatusButtonForPatient = False
-                End If
-            Else
-                _StatusButtonForPatient = True
-            End If
-
-
-            If (objPas.KjOrt = False) AndAlso (objNet.Utg1 = 5 Or objNet.Utg1 = 6 Or objNet.Utg1 = 2) Then
-                Dim autoAdding As Boolean = Convert.ToBoolean(_recordSettings.Item(RecordSettings.AutoAddStockCoveredTeeth).Value.ToString)
-
-                'Hvis ingen tenner finnes
-                If b_SkjultFinnes = False Then
-                    Dim minDate As Date
-                    If b_SkjultFinnesIkkeForAlle = True Then
-                        minDate = IkkeNullDato(ModODBC.sqlGet("SELECT Top 1 Dato FROM Journal WHERE PID = " & GLBPID & " ORDER BY Dato", True, Nothing))
-                        ' A zero date from the lookup falls back to the current time.
-                        If minDate = #12:00:00 AM# Then
-                            minDate = Now
-                        Else
-                            ' Dating the baseline 60 seconds before the earliest entry makes it
-                            ' sort first. An earliest entry at 10:00:00 gives 09:59:00.
-                            minDate = DateAdd(DateInterval.Second, -60, minDate)
-                        End If
-                    Else
-                        minDate = Now
-                    End If
-
-                    Dim dateOfBirth As Date = CType(OpusGlobal.Instance().ActiveCustomer, MainActor).BirthDate
-                    ' DateDiff by year counts calendar-year boundaries, not completed years.
-                    ' Someone born on 31 December counts as 13 on 1 January of the year thirteen
-                    ' later. From then on they get the permanent set.
-                    If DateDiff(DateInterval.Year, dateOfBirth, Today, FirstDayOfWeek.Monday, FirstWeekOfYear.Jan1) < 13 Then 'Set milk teeth
-                        Dim msgamelketenner As String = ""
-                        If rsStat.rs.RecordCount = 0 Then
-                            msgamelketenner = LoadResString("strAutomaticRegistrationOfMilkTeeth") & vbNewLine & LoadResString("strAutomaticRegistrationOfMilkTeeth2")
-                        Else
-                            msgamelketenner = LoadResString("strAutomaticRegistrationOfMilkTeeth3") & vbNewLine & LoadResString("strAutomaticRegistrationOfMilkTeeth4") & vbNewLine & LoadResString("strAutomaticRegistrationOfMilkTeeth2")
-                        End If
-
-                        If Not autoAdding Then
-                            autoAdding = UserMessage.ShowQuestion(msgamelketenner) = Windows.Forms.DialogResult.Yes
-                        End If
-
-                        If autoAdding Then
-                            ST = New SnomedCTStat(AdoCon)
-                            For i = 11 To 45
-                                ' Each baseline row is stored with code 10200, status 'D', RefTBID
-                                ' 0 and today's date in the text, but dated minDate. Its new ID is
-                                ' passed on for the SNOMED statistics update.
-                                id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10200 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, " & i & ", '[a] " & LoadResString(328) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
-                                ST.Snomed_UpdateStatFromID(id, False, False)
-                                ' Skipping from 15 to 20 lets Next land on 21, so the milk set is
-                                ' 11-15, 21-25, 31-35 and 41-45: 20 entries in all.
-                                If i = 15 Or i = 25 Or i = 35 Then i = i + 5
-                            Next
-
-                            ' False tells the caller that baseline entries were inserted. It is
-                            ' returned True when nothing was added.
-                            CreateTeeth = False
-                            Exit Function
-                        End If
-                    Else 'Set permanent teeth
-                        Dim msguttannsett As String = ""
-
-                        If rsStat.rs.RecordCount = 0 Then
-                            msguttannsett = LoadResString("strAutomaticRegistrationOfPermanentTeeth") & vbNewLine & LoadResString("strAutomaticRegistrationOfPermanentTeeth2")
-                        Else
-                            msguttannsett = LoadResString("strAutomaticRegistrationOfPermanentTeeth3") & vbNewLine & LoadResString("strAutomaticRegistrationOfPermanentTeeth4") & vbNewLine & LoadResString("strAutomaticRegistrationOfPermanentTeeth2")
-                        End If
-
-                        ' Without the setting, the question is asked only when RegMerged is
-                        ' DBNull. Otherwise no permanent teeth are added.
-                        If Not autoAdding AndAlso IsDBNull(CType(_opusGlobal.ActiveCustomer, Actor).drActor.Item("RegMerged")) Then
-                            autoAdding = UserMessage.ShowQuestion(msguttannsett) = Windows.Forms.DialogResult.Yes
-                        End If
-
-                        If autoAdding Then
-                            ST = New SnomedCTStat(AdoCon)
-                            For i = 0 To 3
-                                ' A wisdom tooth is added only when the last row read for it had a
-                                ' code other than 10100 or 10200. A tooth with no rows stays
-                                ' False.
-                                If tenner(i) = True Then
-                                    Select Case i
-                                        Case 0
-                                            id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, 18, '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
-                                        Case 1
-                                            id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, 28, '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
-                                        Case 2
-                                            id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, 38, '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
-                                        Case 3
-                                            id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, 48, '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
-                                    End Select
-
-                                    ST.Snomed_UpdateStatFromID(id, False, False)
-                                End If
-                            Next
-
-                            ST = New SnomedCTStat(AdoCon)
-                            For i = 11 To 47
-                                id = sqlGetNumber2("INSERT INTO Journal (Kode, BID, RID, User_ID, CodeX, Tann, Tekst, Status, PID, Dato, RefTBID) VALUES (" & 10100 & ", " & pubWID & ", " & pubCID & ", " & OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID.ToString() & ", 1, " & i & ", '[a] " & LoadResString(329) & " " & Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Today, "Short date") & "', 'D', " & GLBPID & ", " & JrsqlDato(minDate) & ", 0)")
-                                ST.Snomed_UpdateStatFromID(id, False, False)
-                                ' Skipping from 17 to 20 lets Next land on 21, so the permanent
-                                ' set is 11-17, 21-27, 31-37 and 41-47: 28 entries. Teeth 18, 28,
-                                ' 38 and 48 are handled by the loop above.
-                                If i = 17 Or i = 27 Or i = 37 Then i = i + 3
-                            Next
-
-                            CreateTeeth = False
-                        End If
-                    End If
-
-                End If
-            End If
-            rsStat.rs.Close()
-        End If
-    End Function
-
-    ' From Journal.18.vb; waits for: Type 'frmEndreJrTxt' is not defined.
-    ''' <summary>
-    ''' Builds the row menu from the record state, shows it, and then acts on the choice that the
-    ''' menu handlers leave in GLBLong.
-    ''' </summary>
-    Private Sub DailyNoticePopup()
-
-        Dim msg As String
-
-        Dim objForm As System.Windows.Forms.Form
-        Dim scriptText As String
-        ' meny ... for skredder.
-
-        SetAllMenuesVisibleFalse()
-
-        mnuAterforJournal.Visible = True
-
-        ' Signed rows never get edit options; only "Tilbakefør journal" stays visible for them.
-        If objJr.rs.Fields("SignDato").Value Is System.DBNull.Value Then
-            If objJr.rs.Fields("Status").Value = "U" Then
-                mnuSignJournal.Visible = True
-            End If
-
-            ' Delete and edit are only offered while Dato is less than 14 days old, measured from
-            ' the current time. For example, a row dated 15 days ago shows none of these items.
-            If objJr.rs.Fields("Dato").Value > Now.AddDays(-14) Then
-                mSlett.Visible = True
-                mEndreBeh.Visible = True
-                mAEndre.Visible = True
-                mAEndreTekst.Visible = True
-                If objJr.rs.Fields("Status").Value = "U" Or _
-                                    objJr.rs.Fields("Status").Value = "STU" Then
-                    ' Changing treatment time is only offered for status "U" or "STU".
-                    mAEndreBehTid.Visible = True
-                End If
-            End If
-        End If
-
-        ' Control.MousePosition is in screen coordinates, so it is converted to coordinates
-        ' relative to the form before the menu is shown.
-        mJrGrid.Show(Me, PointToClient(New System.Drawing.Point(Control.MousePosition.X, Control.MousePosition.Y)))
-
-        ' This lets the menu click handlers run and set GLBLong before it is read below.
-        System.Windows.Forms.Application.DoEvents()
-        If GLBLong <> 0 Then
-            Select Case GLBLong
-
-                Case 1
-
-                    ' GLBLong is cleared first so that a later popup does not repeat this action.
-                    GLBLong = 0
-
-                    msg = ""
-                    Dim selectedRowCount As Integer
-
-                    ' A row counts as selected when its Tag is True. The preview text in the
-                    ' question is only used when exactly one row is selected.
-                    For Each row As DataGridViewRow In DV.Rows
-                        If row.Tag = True Then selectedRowCount += 1
-                    Next
-
-                    If selectedRowCount = 1 Then
-
-                        scriptText = GetShortText(
-                        IkkeNull(objJr.rs.Fields("Tekst").Value).ToString(), 15)
-                        If scriptText <> "" Then
-                            msg = String.Format(LoadResString("str9464"), scriptText)
-                        Else
-                            msg = LoadResString("str4071")
-                        End If
-                    Else
-                        msg = LoadResString("str4071")
-                    End If
-
-
-                    If UserMessage.ShowWarningQuestion(Me, msg) = System.Windows.Forms.DialogResult.Yes Then
-                        SlettLinje()
-                    End If
-
-                Case 2
-                    GLBLong = 0
-                    Dim RadStatus As String
-
-                    RadStatus = CStr(IkkeNull(objJr.rs.Fields("Status").Value))
-                    ' Another employee's row is refused unless its status is "STU" or "STD"; rows
-                    ' with those two statuses can be edited by anyone.
-                    If (objJr.rs.Fields("BID").Value <> pubWID) And (RadStatus <> "STU" And RadStatus <> "STD") Then
-                        UserMessage.ShowInformation(Me, LoadResString(4105))
-                        Exit Sub
-                    Else
-                        Select Case RadStatus
-                            ' Any status not listed here silently opens nothing.
-                            Case "F", "D", "T", "P", "U", "STF", "STD", "STT", "STP", "STU"
-                                objForm = New frmEndreJrTxt
-                                objForm.ShowDialog()
-                        End Select
-                    End If
-                Case 4
-
-                    GLBLong = 0
-                    Dim RadStatus As String
-
-                    RadStatus = CStr(IkkeNull(objJr.rs.Fields("Status").Value))
-                    If (objJr.rs.Fields("BID").Value <> pubWID) And (RadStatus <> "STU" And RadStatus <> "STD") Then
-                        UserMessage.ShowInformation(Me, LoadResString(4105))
-                        Exit Sub
-                    Else
-                        Dim frm As New frmEndreJrTn()
-                        frm.ShowDialog()
-                    End If
-                Case 3
-
-                Case 14
-
-                    If UserMessage.ShowQuestion(LoadResString("str4117")) = Windows.Forms.DialogResult.Yes Then
-
-
-                        Dim jrID As Long = objJr.rs.Fields("ID").Value
-                        ' The 2008 rule set is chosen only when InsuranceSystem is exactly 200807.
-                        Dim vis2008RegelVerk As Boolean = objJr.rs.Fields("InsuranceSystem").Value = 200807
-                        Dim result = pAterforJournal(jrID, vis2008RegelVerk, 0, Nothing, -1)
-
-                        ' On a failed reset, nothing is audited and the grid is not reloaded.
-                        If result = False Then
-                            Exit Sub
-                        End If
-
-                        Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
-                                      CType(jrID, Integer), 0, _
-                                      clsAudit.AuditType.Update, clsAudit.AuditEvent.ResetDentalRecord, clsAudit.AuditSeverity.High, "Reset Record PatientID " & GLBPID, False)
-
-                        ' A successful reset also leaves without reaching VelgFraBase.
-                        Exit Sub
-
-                    End If
-
-                Case 24
-                    GLBLong = 0
-
-                    ' Only the employee who owns the row may change its treatment date, with no
-                    ' status exception.
-                    If objJr.rs.Fields("BID").Value <> pubWID Then
-
-                        UserMessage.ShowInformation(Me, LoadResString(4105))
-                        Exit Sub
-                    End If
-
-                    'Check if Status is Rolled Back
-                    If (RolledBackRecord(CInt(objJr.rs.Fields("ID").Value), Nothing)) Then
-
-
-                        ' GLBDate is how the date dialog receives its starting value. It falls
-                        ' back to Dato when BehDato is empty.
-                        If Not IsDBNull(objJr.rs.Fields("BehDato").Value) Then
-                            GLBDate = CDate(objJr.rs.Fields("BehDato").Value)
-                        Else
-                            GLBDate = CDate(objJr.rs.Fields("Dato").Value)
-                        End If
-
-                        Dim Form_frmJrBehTid_1 As New frmJrBehTid
-
-                        Form_frmJrBehTid_1.jrDato = objJr.rs.Fields("Dato").Value
-                        Form_frmJrBehTid_1.cmdIdag.Visible = False
-                        ' The delete button lets the dialog clear the date; clearing comes back in
-                        ' GLBDate as OADate -1.
-                        Form_frmJrBehTid_1.cmdDelete.Visible = True
-
-                        Form_frmJrBehTid_1.ShowDialog()
-
-                        ' OADate 0 means no change. OADate -1 writes DBNull into BehDato. Any
-                        ' other date is stored as is.
-                        If GLBDate <> System.DateTime.FromOADate(0) Then
-                            If GLBDate = System.DateTime.FromOADate(-1) Then
-                                objJr.rs.Fields("BehDato").Value = System.DBNull.Value
-                            ElseIf IsDate(GLBDate) Then
-                                objJr.rs.Fields("BehDato").Value = GLBDate
-                            End If
-
-                            objJr.rs.Update()
-
-                            Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
-                             CInt(objJr.rs.Fields("ID").Value), 0, _
-                             clsAudit.AuditType.Update, clsAudit.AuditEvent.UpdateDentalRecord, clsAudit.AuditSeverity.High, "Update Record Date/Time " & GLBPID, False)
-
-                        End If
-
-                    Else
-
-                        Select Case BNum(objJr.rs.Fields("InsuranceSystem").Value)
-
-                            ' For these insurance systems, frmNoEndreRefusjon opens instead of the
-                            ' date dialog.
-                            Case 201501, 201601, 201701, 201801, 201901, _
-                                    202001, 202101, 202201, 202301, 202401, _
-                                    202501, 202601
-
-                                If Not IsDBNull(objJr.rs.Fields("BehDato").Value) Then
-                                    GLBDate = CDate(objJr.rs.Fields("BehDato").Value)
-                                Else
-                                    GLBDate = CDate(objJr.rs.Fields("Dato").Value)
-                                End If
-
-                                Dim frm As New frmNoEndreRefusjon
-                                If IsDate(objJr.rs.Fields("BehDato").Value) Then
-                                    frm.DatoTid = objJr.rs.Fields("BehDato").Value
-                                Else
-                                    frm.DatoTid = objJr.rs.Fields("Dato").Value
-                                End If
-                                frm.InsuranceSystem = BNum(objJr.rs.Fields("InsuranceSystem").Value)
-                                frm.ShowDialog()
-                                frm = Nothing
-
-                            Case Else
-
-                                If Not IsDBNull(objJr.rs.Fields("BehDato").Value) Then
-                                    GLBDate = CDate(objJr.rs.Fields("BehDato").Value)
-                                Else
-                                    GLBDate = CDate(objJr.rs.Fields("Dato").Value)
-                                End If
-
-                                Dim Form_frmJrBehTid_1 As New frmJrBehTid
-
-                                Form_frmJrBehTid_1.jrDato = objJr.rs.Fields("Dato").Value
-                                Form_frmJrBehTid_1.cmdIdag.Visible = False
-                                Form_frmJrBehTid_1.cmdDelete.Visible = True
-
-                                Form_frmJrBehTid_1.ShowDialog()
-
-                        End Select
-
-                    End If
-
-                    If GLBDate <> System.DateTime.FromOADate(0) Then
-                        If GLBDate = System.DateTime.FromOADate(-1) Then
-                            objJr.rs.Fields("BehDato").Value = System.DBNull.Value
-                        ElseIf IsDate(GLBDate) Then
-                            objJr.rs.Fields("BehDato").Value = GLBDate
-                        End If
-
-                        objJr.rs.Update()
-
-                        Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
-                            CInt(objJr.rs.Fields("ID").Value), 0, _
-                            clsAudit.AuditType.Update, clsAudit.AuditEvent.UpdateDentalRecord, clsAudit.AuditSeverity.High, "Update Record Date/Time " & GLBPID, False)
-
-                    End If
-                    ' GLBDate is put back to the "no change" value so the next dialog does not
-                    ' start from, or write back, a stale date.
-                    GLBDate = System.DateTime.FromOADate(0)
-
-            End Select
-
-            ' The grid reloads after every handled choice, except the paths that leave early with
-            ' Exit Sub.
-            VelgFraBase(True, False)
-        End If
-
-    End Sub
-
-    ' From Journal.19.vb; waits for: 'ViewingOnly' is not a member of 'RemittanceFormModesEnum'.
-    Private Sub mnuShowTreatmentRequest_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' The ID comes from the record currently positioned in objJr.rs.
-        Dim treatmentRequestID As Int32 = CInt(objJr.rs.Fields("ID").Value)
-        Dim treatmentRequest As TreatmentRequest = New TreatmentRequestController().GetTreatmentRequestByRecordId(treatmentRequestID)
-        Dim eventArg As New OpenTreatmentRequestEventArgs
-        eventArg.Mode = RemittanceFormModesEnum.ViewingOnly
-        eventArg.tr = treatmentRequest
-        MessageBroker.Instance.PostMessage(Me, eventArg, MessageQueues.General)
-    End Sub
-
-    ' From Journal.19.vb; waits for: 'Create' is not a member of 'RemittanceFormModesEnum'.
-    Private Sub mnuTreatmentRequest_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim eventArg2 As New OpenTreatmentRequestEventArgs
-        eventArg2.Mode = RemittanceFormModesEnum.Create
-        MessageBroker.Instance.PostMessage(Me, eventArg2, MessageQueues.General)
-    End Sub
-
     ' From Journal.19.vb; waits for: 'eQulanLogin' is not declared. It may be inaccessible due to its protection level.
     Private Sub mnuEQulanOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
@@ -3693,27 +1348,6 @@ Partial Public Class Journal
         End Try
     End Sub
 
-    ' From Journal.19.vb; waits for: 'pAterforJournal' is not a member of 'JOURNAL1'.
-    Private Sub ReverseTextComments(ByVal id As Integer)
-        Dim blnResult As Boolean
-        Dim lngRef As Long
-        Dim textCommentsController As New JournalController()
-        Dim selectedRowsDS As New DataSet
-        Try
-            selectedRowsDS = textCommentsController.GtalsaNixTextCommentByID(id)
-            If selectedRowsDS.Tables(0).Rows.Count > 0 Then
-                For Each row As DataRow In selectedRowsDS.Tables(0).Rows
-                    ' Each comment row is handled on its own, so a failure partway leaves earlier
-                    ' rows already processed.
-                    JOURNAL1.pAterforJournal(CInt(row("ID")), blnResult, lngRef, Nothing, -1)
-                Next
-            End If
-        Catch ex As Exception
-            ErrMod.VisErr(Me, ex, "CreateJournalTextRow")
-        End Try
-
-    End Sub
-
     ' From Journal.19.vb; waits for: Type 'Rallavik.UI.Main.Helper.EPrescriptionNorwayFMHelper' is not defined.
     Private Sub ShowPrescription(ByVal sender As Object, ByVal e As System.EventArgs)
 
@@ -3740,168 +1374,6 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From Journal.2.vb; waits for: 'ActorChanged' is not declared. It may be inaccessible due to its protection level.
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Dim PrevCursor As Cursor
-        PrevCursor = Cursor.Current
-        Cursor.Current = Cursors.WaitCursor
-        Try
-
-            With Global.OPUS.Global.OpusGlobal.Instance()
-                RemoveHandler .RefreshDentalForms, AddressOf RefreshDentalForms
-                RemoveHandler .SignLines, AddressOf SignAllLines
-                RemoveHandler .ActiveEmployeeChanged, AddressOf ActiveEmployeeChanged
-                RemoveHandler .ActiveUserChanged, AddressOf ActiveUserChanged
-                RemoveHandler .ActiveCustomerChanged, AddressOf ActorChanged
-                RemoveHandler .ActiveCustomerRefreshed, AddressOf ActorRefreshed
-                RemoveHandler .VisiQuickImageReceived, AddressOf VisiQuickImageReceived
-            End With
-
-            If Disposing Then
-                If Not _KjTann_0 Is Nothing Then
-                    DisposeImage(_KjTann_0)
-                    _KjTann_0.Dispose()
-                    _KjTann_0 = Nothing
-                End If
-                If Not _KjTann_1 Is Nothing Then
-                    DisposeImage(_KjTann_1)
-                    _KjTann_1.Dispose()
-                    _KjTann_1 = Nothing
-                End If
-                If Not _KjTann_2 Is Nothing Then
-                    DisposeImage(_KjTann_2)
-                    _KjTann_2.Dispose()
-                    _KjTann_2 = Nothing
-                End If
-                If Not _KjTann_3 Is Nothing Then
-                    DisposeImage(_KjTann_3)
-                    _KjTann_3.Dispose()
-                    _KjTann_3 = Nothing
-                End If
-                If Not kjBilde Is Nothing Then
-                    Me.pic2.Controls.Remove(kjBilde)
-                    DisposeImage(kjBilde)
-                    kjBilde.Dispose()
-                    kjBilde = Nothing
-                End If
-                If Not kjTann0 Is Nothing Then
-                    Me.pic2.Controls.Remove(kjTann0)
-                    DisposeImage(kjTann0)
-                    kjTann0.Dispose()
-                    kjTann0 = Nothing
-                End If
-                If Not kjTann1 Is Nothing Then
-                    Me.pic2.Controls.Remove(kjTann1)
-                    DisposeImage(kjTann1)
-                    kjTann1.Dispose()
-                    kjTann1 = Nothing
-                End If
-                If Not kjTann2 Is Nothing Then
-                    Me.pic2.Controls.Remove(kjTann2)
-                    DisposeImage(kjTann2)
-                    kjTann2.Dispose()
-                    kjTann2 = Nothing
-                End If
-                If Not kjTann3 Is Nothing Then
-                    Me.pic2.Controls.Remove(kjTann3)
-                    DisposeImage(kjTann3)
-                    kjTann3.Dispose()
-                    kjTann3 = Nothing
-                End If
-
-                Me.PanelStatus.Controls.Remove(pic2)
-                Me.ToolStripContainer1.ContentPanel.Controls.Remove(PanelStatus)
-                Me.Controls.Remove(Me.ToolStripContainer1)
-
-                ' The buttons let go of their image lists before those lists are disposed below.
-                Me._cmdStart_0.ImageList = Nothing
-                Me._cmdStart_1.ImageList = Nothing
-                Me._cmdStart_2.ImageList = Nothing
-                Me.cmdFinn.ImageList = Nothing
-                Me._cmdStart_70.ImageList = Nothing
-                Me._cmdStart_71.ImageList = Nothing
-                Me._cmdStart_72.ImageList = Nothing
-                Me._cmdStart_73.ImageList = Nothing
-                Me._cmdStart_74.ImageList = Nothing
-                Me._cmdStart_75.ImageList = Nothing
-
-                Me._cmdStart_0.ImageList = Nothing
-                Me._cmdStart_1.ImageList = Nothing
-                Me._cmdStart_2.ImageList = Nothing
-                Me._cmdStart_3.ImageList = Nothing
-                Me._cmdStart_6.ImageList = Nothing
-                Me._cmdStart_8.ImageList = Nothing
-                Me._cmdStart_9.ImageList = Nothing
-                Me._cmdStart_10.ImageList = Nothing
-                Me._cmdStart_11.ImageList = Nothing
-
-                If Not ImageList1 Is Nothing Then
-                    DisposeImages(ImageList1)
-                    ImageList1.Dispose()
-                    ImageList1 = Nothing
-                End If
-                If Not ImageList2 Is Nothing Then
-                    DisposeImages(ImageList2)
-                    ImageList2.Dispose()
-                    ImageList2 = Nothing
-                End If
-                If Not ImageList3 Is Nothing Then
-                    DisposeImages(ImageList3)
-                    ImageList3.Dispose()
-                    ImageList3 = Nothing
-                End If
-                If Not ImageList4 Is Nothing Then
-                    DisposeImages(ImageList4)
-                    ImageList4.Dispose()
-                    ImageList4 = Nothing
-                End If
-
-                If Not (components Is Nothing) Then
-                    components.Dispose()
-                    components = Nothing
-                End If
-
-                ' Clears the shared default instance so it does not keep a disposed form.
-                If Not m_vb6FormDefInstance Is Nothing Then
-                    m_vb6FormDefInstance = Nothing
-                End If
-
-                If Not Me.Status1 Is Nothing Then
-                    Me.PanelStatus.Controls.Remove(Me.Status1)
-                    Me.Status1.Dispose()
-                    Me.Status1 = Nothing
-                End If
-
-                If Not Me.JournalStatus1 Is Nothing Then
-                    Me.ToolStripContainer1.ContentPanel.Controls.Remove(Me.JournalStatus1)
-                    Me.JournalStatus1.Dispose()
-                    Me.JournalStatus1 = Nothing
-                End If
-
-                If Not Me.journalDataSet Is Nothing Then
-                    Me.journalDataSet.Clear()
-                    Me.journalDataSet.Dispose()
-                    Me.journalDataSet = Nothing
-                End If
-
-                If Not Me.stringBuilder Is Nothing Then
-                    Me.stringBuilder.Remove(0, Me.stringBuilder.Length)
-                    Me.stringBuilder = Nothing
-                End If
-
-                ' Detaches the shared MainOpus.objJr recordset from its connection when this form
-                ' closes.
-                If Not MainOpus.objJr.rs.ActiveConnection Is Nothing Then
-                    MainOpus.objJr.rs.ActiveConnection = Nothing
-                End If
-            End If
-        Catch ex As Exception
-            VisErr(Me, ex, "Journal.Dispose")
-        Finally
-            Cursor.Current = PrevCursor
-        End Try
-        MyBase.Dispose(Disposing)
-    End Sub
     ' From Journal.20.vb; waits for: Type 'SubscriptionFunctions' is not defined.
     Private Sub MenuEndSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
@@ -3937,6 +1409,7 @@ Partial Public Class Journal
 
 
     End Sub
+
     ' From Journal.20.vb; waits for: 'IsInvoiceExported' is not a member of 'InvoiceExportController'.
     Private Function IsExportedInvoiceRow(id As Integer) As Boolean
 
@@ -3962,7 +1435,7 @@ Partial Public Class Journal
         Return CShort(invoiceRow("Type")) = DbInvoice.InvoiceType.MainInvoice
     End Function
 
-    ' From Journal.20.vb; waits for: 'KortTidTandVård' is not a member of 'SjukraApplicationType'.
+    ' From Journal.20.vb; waits for: 'Enums' is not declared. It may be inaccessible due to its protection level.
     Private Sub mnuSjukraApplicationItem_Click(sender As Object, e As System.EventArgs)
         Dim journalIds = GetSelectedRowsApplication()
         If journalIds.Count = 0 Then
@@ -4126,244 +1599,6 @@ Partial Public Class Journal
         _opusGlobal.OpenSFM(sender, e)
         Call CObj(New SfmJournalHelper()).RegisterMedicationsChecked()
     End Sub
-
-    ' From Journal.20.vb; waits for: 'Dokument' is not a member of 'Entity'.
-    Private Function CanEditLockedDocumentRow(kode As Integer) As Boolean
-        ' In release builds locked document rows are never editable.
-        If BusinessLogic.Const.General.IsRelease Then
-            Return False
-        End If
-
-        Dim codes As Integer() = {22100, 22150, 29392, 29399, 32100, 32101, _
-                                  32102, 32103, 32104, 22800, 22801, 22802, _
-                                  22803, 22805, 22806, 22850}
-        ' The code must be in the list, and the user must also have Modify access to documents.
-        Return Array.IndexOf(codes, kode) >= 0 AndAlso
-               OpusGlobal.Instance().Permission.HasAccess(Main.Entity.Dokument, Main.Permission.Modify)
-    End Function
-
-
-    ' From Journal.4.vb; waits for: 'Soskenmoderarsjon' is not a member of 'RecordSettings'.
-    ''' <summary>
-    ''' A change is only acted on after load and outside Refreshing, and it is compared with the
-    ''' value captured on Enter.
-    ''' </summary>
-    Private Sub cboRefusjon_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboRefusjon.SelectedIndexChanged
-
-        If loaded And Not Refreshing Then
-            If oldRefusjon <> VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex) Then
-                ' If the user answers No, the combo keeps the new selection, but objPas and
-                ' oldRefusjon are left unchanged.
-                If (UserMessage.ShowWarningQuestion(Me, LoadResString(4006)) = DialogResult.Yes) Then
-                    ' The sibling discount notice appears only for refund categories 1 and 2, and
-                    ' only when that record setting is on.
-                    If (_recordSettings(RecordSettings.Soskenmoderarsjon).Value = True) AndAlso _
-                        (VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex) = 1 Or VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex) = 2) Then
-                        UserMessage.ShowInformation(LoadResString("strSoskenModerasjonQ"))
-                    End If
-                    objPas.Refusjon = CShort(VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex))
-                    objPas.UpdateOrthoRefund(objPas.Refusjon)
-                    ' Recalculating the agreement is optional; the refund category is saved either
-                    ' way.
-                    Dim laspopnet As DialogResult = UserMessage.ShowQuestion(Me, LoadResString(9347))
-                    If laspopnet = DialogResult.Yes Then
-                        modKjOrt.RecalcAvtale(GLBPID, CShort(VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex)))
-                    End If
-                    ' oldRefusjon is updated only after the change is accepted, so later changes
-                    ' compare against the last accepted value.
-                    oldRefusjon = CShort(VB6.GetItemData(cboRefusjon, cboRefusjon.SelectedIndex))
-                End If
-            End If
-        End If
-    End Sub
-
-    ' From Journal.5.vb; waits for: 'All' is not a member of 'DisplayMode'.
-	Private Sub cmdKjOrt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdKjOrt5.MouseUp, cmdKjOrt4.MouseUp, cmdKjOrt3.MouseUp, cmdKjOrt2.MouseUp, cmdKjOrt1.MouseUp, cmdKjOrt0.MouseUp, cmdKjOrt20.MouseUp, cmdKjOrt6.MouseUp, cmdKjOrt14.MouseUp, cmdKjOrt19.MouseUp, cmdKjOrt17.MouseUp, cmdKjOrt18.MouseUp, cmdKjOrt16.MouseUp, cmdKjOrt15.MouseUp, cmdKjOrt13.MouseUp, cmdKjOrt12.MouseUp, cmdKjOrt11.MouseUp, cmdKjOrt21.MouseUp, cmdKjOrt10.MouseUp, cmdKjOrt9.MouseUp, cmdKjOrt8.MouseUp, cmdKjOrt7.MouseUp
-		
-		Dim eventArgs2 As MouseEventArgs
-		Dim str As Object
-		Dim index As Short
-		Dim neste As Short
-		Dim ctl As Object
-		
-		If TypeOf eventArgs Is MouseEventArgs Then
-            eventArgs2 = DirectCast(eventArgs, MouseEventArgs)
-			
-			If eventArgs2.Button = System.Windows.Forms.MouseButtons.Left Then
-				str = eventSender.Name
-				' The variable names index and neste swap between cases, but every StartKjeveOrt
-				' call passes the 292x0 code first and the small number second, e.g. cmdKjOrt1
-				' gives (29220, 2).
-				Select Case str
-					Case "cmdKjOrt0" 'Kjeveortopedi
-                        index = 29210 
-                        neste = 0
-
-                        StartKjeveOrt(index, neste)
-					Case "cmdKjOrt1"
-                        neste = 29220
-                        index = 2
-                        StartKjeveOrt(neste, index)
-					Case "cmdKjOrt2"
-                        index = 29230
-                        neste = 3
-                        StartKjeveOrt(index, neste)
-					Case "cmdKjOrt3"
-                        neste = 29240
-                        index = 4
-                        StartKjeveOrt(neste, index)
-					Case "cmdKjOrt4"
-                        index = 29250
-                        neste = 5
-                        StartKjeveOrt(index, neste)
-					Case "cmdKjOrt5"
-                        neste = 29260
-                        index = 6
-                        StartKjeveOrt(neste, index)
-					Case "cmdKjOrt6"
-                        index = 29270
-                        neste = 7
-                        StartKjeveOrt(index, neste)
-					Case "cmdKjOrt7"
-                        InitNyJrLn(29300, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt8"
-                        InitNyJrLn(29310, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt9"
-                        InitNyJrLn(29320, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt10"
-                        InitNyJrLn(29330, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt11"
-						' Exit Sub also skips the dental form refresh below. A right click on this
-						' button still applies macro 29340.
-						UserMessage.ShowInformation(Me, LoadResString(4007))
-						Exit Sub
-					Case "cmdKjOrt12"
-                        InitNyJrLn(29350, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt13"
-                        ' With Utg1 = 1 only the referral dentist item can appear in the status
-                        ' menu.
-                        If objNet.Utg1 = 1 Then
-                            Me.mIkkeInnkGrKap.Visible = False
-                            Me.mIkkeInnkIflPlan.Visible = False
-                            Me.mFerdig.Visible = False
-                            Me.mIkkeMøtt.Visible = False
-                            Me.mNeiTakk.Visible = False
-                        Else
-                            Me.mIkkeInnkGrKap.Visible = True
-                            Me.mIkkeInnkIflPlan.Visible = True
-                            Me.mFerdig.Visible = True
-                            Me.mIkkeMøtt.Visible = True
-                            Me.mNeiTakk.Visible = True
-                        End If
-						' GLBLong is reset before the menu opens.
-						GLBLong = 0
-                        Dim eksists As Boolean = False
-
-                        ' An empty journal skips the scan, so the referral dentist item stays
-                        ' hidden.
-                        If objJr.rs.RecordCount > 0 Then
-                            objJr.rs.MoveFirst()
-                            ' The scan stops after the first line with code 22150. The recordset
-                            ' cursor is left just past that line, or at EOF when there is no
-                            ' match.
-                            While objJr.rs.EOF = False And eksists = False
-                                If objJr.rs.Fields("Kode").Value() = 22150 Then 'Avview følgebrev.
-                                    eksists = True
-                                End If
-                                objJr.rs.MoveNext()
-                            End While
-                        End If
-
-                        If eksists Then
-                            Me.mChangeRefDentist.Visible = True
-                        Else
-                            Me.mChangeRefDentist.Visible = False
-                        End If
-
-						' The menu opens against the right edge of the button, at x = button width
-						' and y = 0.
-						Me.mStatus.Show(CType(Me.cmdKjOrt13, System.Windows.Forms.Control), New System.Drawing.Point(Me.cmdKjOrt13.Width, 0))
-						System.Windows.Forms.Application.DoEvents()
-										
-					Case "cmdKjOrt14"
-                        InitNyJrLn(29391, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt15"
-                        InitNyJrLn(29393, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt16"
-                        InitNyJrLn(29394, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt17"
-                        InitNyJrLn(29395, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt18"
-                        InitNyJrLn(29396, 0, False, 0, Nothing, 0, 1, Nothing)
-					Case "cmdKjOrt19"
-                        InitNyJrLn(29397, 0, False, 0, Nothing, 0, 1, Nothing)
-					' Same code as cmdKjOrt1 (29220), but with 1 as the second argument instead of
-					' 2.
-					Case "cmdKjOrt20"
-                        neste = 29220
-                        index = 1
-
-                        StartKjeveOrt(neste, index)
-					Case "cmdKjOrt21"
-                        InitNyJrLn(29387, 0, False, 0, Nothing, 0, 1, Nothing)
-				End Select
-				
-				' Only left clicks reach this refresh, and only when newGraphics is off.
-				If Not newGraphics Then
-					OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
-				End If
-			ElseIf eventArgs2.Button = System.Windows.Forms.MouseButtons.Right Then
-                Dim Vis As DisplayMode
-								
-                ' The macro list covers all steps when chkVis1_4 is checked, otherwise only active
-                ' ones.
-                If Me.chkVis1_4.CheckState = System.Windows.Forms.CheckState.Checked Then
-                    Vis = DisplayMode.All
-                Else
-                    Vis = DisplayMode.OnlyActive
-                End If
-				
-				Dim CodeCPR As Integer
-				ctl = eventSender.Name
-				Select Case ctl
-					Case "cmdKjOrt7"
-						CodeCPR = 29300
-					Case "cmdKjOrt8"
-						CodeCPR = 29310
-					Case "cmdKjOrt9"
-						CodeCPR = 29320
-					Case "cmdKjOrt10"
-						CodeCPR = 29330
-					Case "cmdKjOrt11"
-						CodeCPR = 29340
-					Case "cmdKjOrt12"
-						CodeCPR = 29350
-					' Left click on this button opens the status menu, while a right click applies
-					' the macro for 29360.
-					Case "cmdKjOrt13"
-						CodeCPR = 29360
-					Case "cmdKjOrt15"
-						CodeCPR = 29393
-					Case "cmdKjOrt16"
-						CodeCPR = 29394
-					Case "cmdKjOrt17"
-						CodeCPR = 29395
-					Case "cmdKjOrt18"
-						CodeCPR = 29396
-					Case "cmdKjOrt19"
-						CodeCPR = 29397
-					Case "cmdKjOrt21"
-						CodeCPR = 29387
-					' cmdKjOrt0 to 6, 14 and 20 have no macro, so a right click on them does
-					' nothing.
-					Case Else
-						Exit Sub
-				End Select
-                ' The array is {code, 0, display mode, 0}.
-                TreatmentMakroSelected(Me, New Integer() {CodeCPR, 0, Vis, 0})
-			End If
-		End If
-	End Sub
 
     ' From Journal.7.vb; waits for: 'DKCheckPricesSFUdanmark' is not a member of 'modDansk'.
     ''' <summary>
@@ -4871,431 +2106,7 @@ Partial Public Class Journal
 
     End Function
 
-    ' From Journal.8.vb; waits for: 'PosSpesialist' is not a member of 'Journal'.
-    ''' <summary>
-    ''' Lays out the journal for the current patient and worker: centres Status1, places the imaging
-    ''' panel, sets grid columns by objWkr.KjOrt, objPas.JType and language, and chains the sum
-    ''' labels leftward from cmdFinn. Errors go to HandleError.
-    ''' </summary>
-    Friend Sub ResizeJournal() 'вместо ResizeBehJournal
-
-        Try
-            Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            Status1.Visible = False 'Husk at SSTab rutiner ikke må kjøre før Status1 er okkupert med rett pasient
-            'UPGRADE_WARNING: Couldn't resolve default property of object kjKasusTekst.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            kjKasusTekst.Visible = False
-
-            ' / gives a Double that is rounded on assignment. Example: DV.Left 0, DV.Width 801,
-            ' Status1.Width 300 gives 400.5 - 150 = 250.5, stored as 250 by banker's rounding.
-            Status1.Left = (DV.Left + DV.Width) / 2 - Status1.Width / 2 'Alltid midt i
-
-            Me.PosSpesialist()
-            ' ResizeXrayPanel places pic2 and PanelImaging from the current DV.Width and
-            ' PanelStatus.Height.
-            Me.ResizeXrayPanel()
-
-            'UPGRADE_WARNING: Couldn't resolve default property of object kjKasusTekst.Top. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            kjKasusTekst.Top = 0
-            'UPGRADE_WARNING: Couldn't resolve default property of object kjKasusTekst.Left. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            kjKasusTekst.Left = (DV.Left + DV.Width) / 2 - PanelStatus.Width / 2
-            'UPGRADE_WARNING: Couldn't resolve default property of object kjKasusTekst.Width. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            'UPGRADE_WARNING: Couldn't resolve default property of object pic2.Width. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            kjKasusTekst.Width = pic2.Width
-            'UPGRADE_WARNING: Couldn't resolve default property of object kjKasusTekst.Height. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            'UPGRADE_WARNING: Couldn't resolve default property of object pic2.Height. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            kjKasusTekst.Height = pic2.Height 'Ikke overta litt av Status1 sin underside
-
-            'UPGRADE_WARNING: Couldn't resolve default property of object picU.Width. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            picU.Width = VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(Me.ClientRectangle.Width) - VB6.PixelsToTwipsX(picU.Left))
-            'UPGRADE_WARNING: Couldn't resolve default property of object picD.Width. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            picD.Width = VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(Me.ClientRectangle.Width) - VB6.PixelsToTwipsX(picD.Left))
-
-            ' SettKnapper runs only when height is left below SplitContainer1.Top after pic(2),
-            ' and objPas.Code1 is not negative. Example: client height 700, SplitContainer1.Top
-            ' 100 and pic(2).Height 150 leave 450.
-            If (Me.ClientRectangle.Height - SplitContainer1.Top - pic.Item(2).Height > 0) AndAlso (objPas.Code1 >= 0) Then Me.SettKnapper(iVenstreKnapp)
-
-            'UPGRADE_WARNING: Couldn't resolve default property of object objWkr. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
-            If objWkr.KjOrt = False Then
-                'Privat/tannlege
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Tn. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                DV.Columns(SSCol.Tn).Width = 20
-                DV.Columns(SSCol.Tn).Visible = True
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Flate. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                DV.Columns(SSCol.Flate).Width = 40
-                DV.Columns(SSCol.Flate).Visible = True
-                ' In Danish the Takst column widens to 71 and takes the strProdNo header; other
-                ' languages keep their header at width 37.
-                Select Case OpusLang
-                    Case Language.Danish
-                        'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                        DV.Columns(SSCol.Takst).Width = 71
-                        'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst.Header_. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                        DV.Columns(SSCol.Takst).HeaderText = LoadResString("strProdNo")
-                    Case Else
-                        'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                        'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                        DV.Columns(SSCol.Takst).Width = 37
-                End Select
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.ProductID. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                DV.Columns(SSCol.ProductID).Visible = False
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.ReferencePrice. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                DV.Columns(SSCol.ReferencePrice).Visible = False
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Diagnose. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                DV.Columns(SSCol.Diagnose).Visible = False
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                DV.Columns(SSCol.Takst).Visible = True
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.t. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                DV.Columns(SSCol.t).Width = 17
-                'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.t.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                DV.Columns(SSCol.t).Visible = True
-            Else
-                'Kjeveortoped
-                If objPas.JType = True Then
-                    'Private
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Tn. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Tn).Width = 0
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Tn.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Tn).Visible = False
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Flate. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Flate).Width = 0
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Flate.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Flate).Visible = False
-                    ' Same Takst rule as in the first branch; here the tooth, surface, product,
-                    ' diagnosis, reference price and t columns are hidden.
-                    Select Case OpusLang
-                        Case Language.Danish
-                            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                            DV.Columns(SSCol.Takst).Width = 71
-                            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst.Header_. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                            DV.Columns(SSCol.Takst).HeaderText = LoadResString("strProdNo")
-                        Case Else
-                            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                            DV.Columns(SSCol.Takst).Width = 37
-                    End Select
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Takst).Visible = True
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.ProductID. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.ProductID).Width = 0
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.ProductID. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.ProductID).Visible = False
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Diagnose. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Diagnose).Width = 0
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Diagnose. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Diagnose).Visible = False
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.ReferencePrice. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.ReferencePrice).Width = 0
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.ReferencePrice. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.ReferencePrice).Visible = False
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.t. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.t).Width = 0
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.t. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.t).Visible = False
-                Else
-                    'Trygd
-                    DV.Columns(SSCol.Tn).Width = 20
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Tn.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Tn).Visible = True
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Flate. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Flate).Width = 40
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Flate.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Flate).Visible = True
-                    ' Same Takst rule as in the first branch.
-                    Select Case OpusLang
-                        Case Language.Danish
-                            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                            DV.Columns(SSCol.Takst).Width = 71
-                            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst.Header_. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                            DV.Columns(SSCol.Takst).HeaderText = LoadResString("strProdNo")
-                        Case Else
-                            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                            DV.Columns(SSCol.Takst).Width = 37
-                    End Select
-
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.ProductID. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.ProductID).Visible = False
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.ReferencePrice. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.ReferencePrice).Visible = False
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Diagnose. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Diagnose).Visible = False
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Takst.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.Takst).Visible = True
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.t. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.t).Width = 17
-                    'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.t.Visible. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    DV.Columns(SSCol.t).Visible = True
-                End If
-            End If
-
-            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Tekst. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            DV.Columns(SSCol.Tekst).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-            If GlbSuperBin = True Then
-            End If
-            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Hon. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            lSum.Width = DV.Columns(SSCol.Hon).Width
-            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            'UPGRADE_WARNING: Couldn't resolve default property of object DV.Columns.Hon. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            lBehSum.Width = DV.Columns(SSCol.Hon).Width
-            ' All summary labels take the Hon column's width.
-            lFBehSum.Width = lBehSum.Width
-            lblPatAvgSum.Width = lBehSum.Width
-            lblFKArvodeSum.Width = lBehSum.Width
-            lblKarensVal.Width = lBehSum.Width
-            ' Labels are chained right to left from cmdFinn, each Left computed from the one set
-            ' just before, so these lines must keep their order. Example: cmdFinn.Left 900 and
-            ' lSum.Width 80 give lSum.Left 816 and lFSum.Left 816 - lFSum.Width.
-            lSum.Left = cmdFinn.Left - lSum.Width - 4
-            lFSum.Left = lSum.Left - lFSum.Width
-            lBehSum.Left = lFSum.Left - lBehSum.Width
-            lFBehSum.Left = lBehSum.Left - lFBehSum.Width
-            lblPatAvgSum.Left = lFBehSum.Left - lblPatAvgSum.Width
-            lblPatAvg.Left = lblPatAvgSum.Left - lblPatAvg.Width
-            lblFKArvodeSum.Left = lblPatAvg.Left - lblFKArvodeSum.Width
-            lblFKArvode.Left = lblFKArvodeSum.Left - lblFKArvode.Width
-            lblKarensVal.Left = lblFKArvode.Left - lblKarensVal.Width
-            lblKarens.Left = lblKarensVal.Left - lblKarens.Width
-            ' Placed from lblFKArvode, so its right edge lines up with that of lblKarensVal.
-            lblKarensToolTip.Left = lblFKArvode.Left - lblKarensToolTip.Width
-
-            If newGraphics Then
-                ' With newGraphics the split container ends where _pic_2 begins.
-                SplitContainer1.Height = _pic_2.Top - SplitContainer1.Top
-            End If
-
-            Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-        Catch ex As Exception
-            Me.HandleError(ex, "Journal.ResizeJournal")
-        End Try
-
-    End Sub
-
-    ' From Journal.8.vb; waits for: 'ShowImageList' is not declared (stands nowhere; modDigitalNorrador builds, re-checked s7-M).
-    ''' <summary>
-    ''' With movePaneOnly it only recentres pic2, and PanelImaging beside it, when both objPas.KjOrt
-    ''' and objWkr.KjOrt are set, and starts no imaging.
-    ''' </summary>
-    Private Sub ResizeXrayPanel(Optional ByVal movePaneOnly As Boolean = False)
-        If movePaneOnly Then
-            'modified just slider position
-            If objPas.KjOrt AndAlso objWkr.KjOrt Then
-                'EV-125245-->
-                'if ortho antell ortho and use
-                If bDimaxisImaging OrElse bShickImaging OrElse bVisiQuickImaging Then
-                    'EV-188282
-                    Dim iLeft As Integer = (Me.DV.Width - pic2.Width - PanelImaging.Width - 10) / 2
-                    ' Positions are written only when they differ, so repeated calls at an
-                    ' unchanged width leave the controls alone.
-                    If iLeft <> pic2.Left Then
-                        pic2.Left = iLeft
-                        PanelImaging.Left = pic2.Right + 10
-                    End If
-                Else
-                    'EV-188282
-                    Dim iLeft As Integer = (Me.DV.Width - pic2.Width) / 2
-                    If iLeft <> pic2.Left Then
-                        pic2.Left = iLeft
-
-                    End If
-                End If
-                'EV-125245<--
-            End If
-            Exit Sub
-        End If
-        Dim picTop As Integer = 0
-        Dim intImgCnt As Integer
-        PanelStatus.Top = picTop
-
-        'EV-125245-->
-        If bDimaxisImaging OrElse bShickImaging OrElse bVisiQuickImaging Then
-            ' Imaging starts only for Code1 above 0, while ResizeJournal calls SettKnapper already
-            ' at 0.
-            If objPas.Code1 > 0 Then
-                ' Only the first set flag, in the order Dimaxis, Shick, VisiQuick, is used.
-                If bDimaxisImaging Then
-                    Call modDigitalNorrador.StartNorrador(Me.Handle.ToInt32, 10, V8Hybrid, "I", True)
-                    Call ShowImageList(DxImgCnt)
-                ElseIf bShickImaging Then
-                    Call ShowImageList(CDR.CdrStudies(objPas.Code1))
-                ElseIf bVisiQuickImaging Then
-                    Call ShowImageList(intImgCnt)
-                End If
-
-            End If
-        End If
-        'EV-125245<--
-
-        If objPas.KjOrt AndAlso objWkr.KjOrt Then
-            If PanelImaging.Height <> PanelStatus.Height Then
-
-                PanelImaging.Height = PanelStatus.Height
-            End If
-
-            'EV-125245-->
-            'if ortho antell ortho and use
-            If bDimaxisImaging OrElse bShickImaging OrElse bVisiQuickImaging Then
-                ' Same centring as the movePaneOnly path, with a 10 pixel gap between pic2 and
-                ' PanelImaging.
-                pic2.Left = (Me.DV.Width - pic2.Width - PanelImaging.Width - 10) / 2
-                PanelImaging.Left = pic2.Right + 10
-            Else
-                pic2.Left = (Me.DV.Width - pic2.Width) / 2
-            End If
-            'EV-125245<--
-        Else
-            ' Left is reset only together with Height; when Height is already 388, PanelImaging
-            ' keeps whatever Left it has.
-            If (PanelImaging.Height <> 388) Then
-                'EV-197129
-                PanelImaging.Left = 988
-                PanelImaging.Height = 388
-            End If
-        End If
-    End Sub
-
-    ' From Journal.8.vb; waits for: 'Language' is not declared. It may be inaccessible due to its protection level.
-    ''' <summary>
-    ''' Norwegian only: voids the rounding lines (Kode 2600) of invoice intFaktID for the current
-    ''' patient and returns the sum of their Hon. In other languages it returns 0 and changes
-    ''' nothing.
-    ''' </summary>
-    Private Function ClearRoundingAmount(ByVal intFaktID As Integer, ByVal intBetID As Integer) As Double
-        Dim retVal As Double = 0
-        Try
-            If (OpusLang = Language.Norwegian) Then
-                Dim sqlStr As String = ""
-                Dim avrund As New ADODB.Recordset
-                sqlStr = "SELECT * FROM Journal " & "WHERE FaktID = " & intFaktID & " AND PID=" & GLBPID & " AND Kode = " & 2600
-                avrund.Open(sqlStr, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockOptimistic)
-                If avrund.EOF = False Then
-                    Do While Not avrund.EOF
-                        ' Hon is summed and written into Tekst before it is set to DBNull below,
-                        ' so these steps must keep their order. Example: rounding rows of 0.40 and
-                        ' -0.15 return 0.25.
-                        retVal += avrund("Hon").Value
-                        ' Negating Kode to -2600 takes the line out of the Kode = 2600 query, so a
-                        ' second call for the same invoice finds nothing and returns 0.
-                        avrund("Kode").Value = -1 * avrund("Kode").Value
-                        avrund("Tekst").Value = LoadResString(4044) & ": " & avrund("Tekst").Value & "," & LoadResString(4045) & " " & intBetID & " ; " & GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CStr(avrund("Hon").Value)
-                        avrund("Fakturert").Value = True
-                        avrund("Hon").Value = DBNull.Value
-                        avrund.Update()
-                        avrund.MoveNext()
-                    Loop
-                End If
-                avrund.Close()
-                avrund = Nothing
-            End If
-            ' On an exception this assignment is skipped and the function returns 0, while rows
-            ' already updated stay updated.
-            ClearRoundingAmount = retVal
-        Catch ex As Exception
-            Me.HandleError(ex, "Journal.ClearRoundingAmount")
-        End Try
-
-    End Function
-
-    ' From Journal.8.vb; waits for: 'Language' is not declared. It may be inaccessible due to its protection level.
-    ''' <summary>
-    ''' Reverses receipt ID: returns False when the terminal prompt or the confirmation is declined,
-    ''' True once its journal rows are processed.
-    ''' </summary>
-    Friend Function RevKvittering(ByRef ID As Integer) As Boolean
-
-        Dim retVal As Boolean
-        Dim SQLString As String = ""
-        Dim RsBet As ADODB.Recordset
-
-        Dim DoDeletePayment As DeleteCardPaymentByPayTerminal
-
-        DoDeletePayment = DoDeleteCardPaymentByPayTerminal(ID)
-
-
-        ' noDoNotDelete ends here with False, before any prompt for 4043.
-        If DoDeletePayment <> DeleteCardPaymentByPayTerminal.noDoNotDelete Then
-            Dim Delete As Boolean = False
-            Select Case DoDeletePayment
-                Case DeleteCardPaymentByPayTerminal.yesDelete
-                    ' yesDelete still needs this second confirmation; any other value deletes
-                    ' without asking.
-                    If ShowWarningQuestion(Me, LoadResString(4043)) = System.Windows.Forms.DialogResult.Yes Then
-                        Delete = True
-                    End If
-                Case Else
-                    Delete = True
-            End Select
-
-            If Delete Then
-
-                RsBet = New ADODB.RecordsetClass
-                SQLString = "SELECT * FROM Journal " & "WHERE BetID = " & ID & " AND PID=" & GLBPID
-                RsBet.Open(SQLString, AdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockOptimistic)
-                If RsBet.EOF = False Then
-                    Select Case OpusLang
-                        Case Language.Swedish
-                            ' Swedish only, and only when the receipt has journal rows: its Kode
-                            ' 32000 rows linked by TVRID are deleted outright, not voided.
-                            SQLString = "Delete from journal WHERE TVRID = " & ID & " and KODE = " & 32000
-                            modODBC.sqlExecute(SQLString, 0, True)
-                    End Select
-                    Do While Not RsBet.EOF
-                        ' Rounding lines are voided as in ClearRoundingAmount: Kode negated, text
-                        ' prefixed, Fakturert set and Hon cleared.
-                        If RsBet("Kode").Value = CShort(2600) Then
-                            RsBet("Kode").Value = -1 * RsBet("Kode").Value
-                            ' The BetID written into the text comes from the current row of
-                            ' objJr.rs, not from ID.
-                            RsBet("Tekst").Value = LoadResString(4044) & ": " & RsBet("Tekst").Value & "," & LoadResString(4045) & " " & CStr(objJr.rs("BetID").Value) & " ; " & GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CStr(RsBet("Hon").Value)
-                            RsBet("Fakturert").Value = True : RsBet("Hon").Value = DBNull.Value
-                        ElseIf RsBet("Kode").Value = CShort(7500) Or RsBet("Kode").Value = CShort(7501) Or RsBet("Kode").Value = CShort(3400) Then
-                            Dim dtmR As Date = sqlGet("Select Dato From Journal Where ID=" & ID, True, Nothing)
-                            ' Short Date strings compare the calendar day only, so a row is voided
-                            ' here when it is dated the same day as the receipt, whatever the
-                            ' time.
-                            If VB6.Format(RsBet("Dato").Value, "Short Date") = VB6.Format(dtmR, "Short Date") Then
-                                RsBet("Kode").Value = -1 * RsBet("Kode").Value
-                                RsBet("Tekst").Value = LoadResString(4044) & ": " & RsBet("Tekst").Value & "," & LoadResString(4045) & " " & CStr(objJr.rs("BetID").Value) & " ; " & GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound) & " " & CStr(RsBet("Hon").Value)
-                                RsBet("Fakturert").Value = True : RsBet("Hon").Value = DBNull.Value
-                            Else
-                                ' Rows from another day are not voided but detached from the
-                                ' receipt, so they count as unbilled again.
-                                RsBet("Fakturert").Value = False : RsBet("BetID").Value = DBNull.Value
-                            End If
-                        Else
-                            ' Every other code is detached the same way, without being voided.
-                            RsBet("Fakturert").Value = False : RsBet("BetID").Value = DBNull.Value
-                        End If
-                        RsBet.Update()
-                        RsBet.MoveNext()
-                    Loop
-                End If
-                RsBet.Close()
-
-                ' Runs whenever the deletion was confirmed, even if the receipt had no journal
-                ' rows.
-                DeleteDivisionPayment(ID, Nothing)
-                retVal = True
-
-            End If
-            RsBet = Nothing
-
-        Else
-            retVal = False
-        End If
-
-        Return retVal
-    End Function
-
-    ' From Journal.9.vb; waits for: 'ElderixDoChangeJournal' is not a member of 'Permission'. (Also: 022's Entity.ElderixJournalView/
-    ' JournalChangeAutoReader/OpusTfr/Jr_Note_P/Jr_Note_U, Permission.ElderixDoEdit, AuditTable.Undefined,
-    ' AuditEvent.JournalToAutoReaderStatus; 023's OPUS.GalbemexLink.frm_FakeAppRec (left out of 023); IsExportedInvoiceRow, VisPopup.)
+    ' From Journal.9.vb; waits for: 'VisPopup' is not declared. It may be inaccessible due to its protection level.
     Private Sub ShowRightClickMenu(ByVal Row As Integer, ByVal Col As Integer, ByVal button As MouseButtons, Optional ByVal elderixJournalRightClickMenu As OPUS.BusinessLogic.Enums.ElderixJournalRightClick = OPUS.BusinessLogic.Enums.ElderixJournalRightClick.Default)
 
         Dim rsJr, rs As ADODB.Recordset
@@ -5388,12 +2199,12 @@ Partial Public Class Journal
                                     rsJr.Open("Select * From Journal Where ID=" & DV(JOURNAL1.SSCol.ID, Row).Value.ToString, AdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                                 End If
                                 If rsJr.EOF Then
-                                    ShowError(Me, LoadResString(4090))
+                                    OPUS.UI.General.UserMessage.ShowError(Me, LoadResString(4090))
                                     Exit Sub
                                 End If
 
                                 If BNum(rsJr.Fields("Fordeling").Value) > 0 Then
-                                    ShowInformation(Me, "Journal ID " & rsJr.Fields("ID").Value & vbNewLine &
+                                    OPUS.UI.General.UserMessage.ShowInformation(Me, "Journal ID " & rsJr.Fields("ID").Value & vbNewLine &
                                                 "Date = " & IkkeNullDato(rsJr.Fields("Dato").Value).ToString("G") & vbNewLine &
                                                 "BehDato = " & IkkeNullDato(rsJr.Fields("BehDato").Value).ToString("G") & vbNewLine &
                                                 "Fakt ID = " & IkkeNullTall(rsJr.Fields("FaktID").Value) & vbNewLine &
@@ -5410,7 +2221,7 @@ Partial Public Class Journal
                                                 "TechnicanAmount = " & IkkeNullTall(rsJr.Fields("TechnicanAmount").Value) & vbNewLine &
                                                 GetString("ResText_Insurancelist", "Insurancelist", False) & " = " & IkkeNullTall(rsJr.Fields("InsuranceSystem").Value))
                                 Else
-                                    ShowInformation(Me, "Journal ID " & rsJr.Fields("ID").Value & vbNewLine &
+                                    OPUS.UI.General.UserMessage.ShowInformation(Me, "Journal ID " & rsJr.Fields("ID").Value & vbNewLine &
                                                 "Date = " & IkkeNullDato(rsJr.Fields("Dato").Value).ToString("G") & vbNewLine &
                                                 "BehDato = " & IkkeNullDato(rsJr.Fields("BehDato").Value).ToString("G") & vbNewLine &
                                                 "Fakt ID = " & IkkeNullTall(rsJr.Fields("FaktID").Value) & vbNewLine &
@@ -5442,7 +2253,7 @@ Partial Public Class Journal
                                 End If
 
                             ElseIf GLBLong = 3 Then '----------UppdateraReferensPris
-                                If ShowQuestion("Vill du uppdatera referenspris? ") = Windows.Forms.DialogResult.Yes Then
+                                If OPUS.UI.General.UserMessage.ShowQuestion("Vill du uppdatera referenspris? ") = Windows.Forms.DialogResult.Yes Then
                                     UpdateOldFKHonValues(rsJr.Fields)
                                     VelgFraBase(True, False)
                                 End If
@@ -5513,7 +2324,7 @@ Partial Public Class Journal
                                                                                                             0,
                                                                                                             [Main].AuditType.Update,
                                                                                                             [Main].AuditEvent.JournalToAutoReaderStatus,
-                                                                                                            [Main].AuditSeverity.Information,
+                                                                                                            CType(1, [Main].AuditSeverity), ' Information: VB cannot tell it from INFORMATION
                                                                                                             "Change status of settlement PatientID " & customer.ActorID.ToString(),
                                                                                                             False))
 
@@ -5606,717 +2417,6 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From Journal.frm.2.vb; waits for: Type 'SnomedCTStat' is not defined (in CreateTeeth, this piece). (s7-Q: DV's BeginInit/EndInit
-    ' called through ISupportInitialize; SettKnapper, ShowGraphics, ResizeTeethBoxes stand. Also: IterateJournalRows -> ProcessJournalRow
-    ' (above) -> JOURNAL1.ShowFordelningText -> modIslandsk.SetRefundRateOrthoIs, no rate held anywhere; VisTenner() stands nowhere
-    ' (the local visTenner answers the name: Me.VisTenner() once it stands); AntallTSoknader/AntallTRegninger,
-    ' modIslandsk.AntallTSoknaderIs/AntallTRegningerIs, WarnAboutTreatmentStartDateTVR2008, ReloadGraphics stand nowhere; its
-    ' Application.DoEvents is ambiguous under this piece's Imports OPUS.Rome.Service only.)
-	Private Sub VelgFraBase(Optional ByVal updateFromDatabase As Boolean = True, Optional ByVal createTeeths As Boolean = False)
-
-		If Not Me.MdiParent Is Nothing Then
-			PerformanceLogger.Instance.LogPerformance("Journal data load", String.Format("updateFromDatabase={0};createTeeths={1}", updateFromDatabase, createTeeths), "VelgFraBase")
-
-			Dim activeJournal As Form = Me.MdiParent.ActiveMdiChild
-			Dim obscured As Boolean = Me.IsCompletelyObscured(Me, Me.MdiParent.MdiChildren)
-			' When another MDI child is active and this form is fully covered, the load is
-			' skipped. _needsVelgFraBase records that a load is still owed. The grid, picture and
-			' toolbar are hidden behind lblInactive.
-			If activeJournal IsNot Me AndAlso obscured Then
-				_needsVelgFraBase = True
-				DV.Visible = False
-				_pic2.Visible = False
-				lblInactive.Visible = True
-				Me.ToolStripContainer1.Visible = False
-				Exit Sub
-			End If
-
-			'Hvis vi ikke vil oppdatere fra Databasen og vi har et objRecordsett
-			'- så sjekker vi om objRecordsett er "ekte" (Ikke tom)
-			'- er den ekte blir det også sjekket at den inneholder rader
-			'- at den er hentet riktig (PID er lik PID i PAS)
-			'- og endelig settes updateFromDatabase. Den blir antagelig false.
-
-			'dette krever (?) at objJr blir hentet opp på nytt senere.....
-			'risiko for å ikke ha objRecordsett.....
-
-			If updateFromDatabase = False AndAlso objJr.rs IsNot Nothing Then
-				' A cached recordset is reused only if it has rows and its first row's PID equals
-				' GLBPID. An empty or foreign recordset forces a fresh fetch.
-				If objJr.rs.RecordCount > 0 Then
-					objJr.rs.MoveFirst()
-					If objJr.rs.Fields("PID").Value <> GLBPID Then updateFromDatabase = True
-				Else
-					updateFromDatabase = True
-				End If
-			End If
-
-			' Both flags are set before the Try, so they stay set even if the load below throws.
-			_needsVelgFraBase = False
-			velgFraBaseExecuted = True
-
-			Try
-				DV.Enabled = False
-				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-				If objPas.ActorID <> GLBPID Then
-					PerformanceLogger.Instance.LogPerformance("Journal data load", "Select patient", "VelgFraBase")
-					PasVelg(GLBPID, False)
-				End If
-				' Boolean locals start False. These flags, and the ones declared below, change
-				' only through IterateJournalRows, and they drive the button colours after the
-				' load.
-				Dim kjInnUpdated As Boolean
-				'UPGRADE_ISSUE: Variabelen kan ha standardverdi som ikke støttes. Klikk for å få flere detaljer.
-				kjInnUpdated = False
-				Dim visTenner As Boolean
-				Dim visSlettede As Boolean
-				Dim isPsychologistTreatmentPlanned As Boolean
-				Dim isPsychologistDiagnosePresent As Boolean
-				Dim isPsychologistTreatmentCompleted As Boolean
-
-				'UPGRADE_ISSUE: Variabelen kan ha standardverdi som ikke støttes. Klikk for å få flere detaljer.
-
-				PerformanceLogger.Instance.LogPerformance("Journal data load", "Select patient", "VelgFraBase")
-				ClearData()
-
-				'ORTHO
-				'sjekker om klinikken bruker KjOrt...
-				If Not objWkr.KjOrt Then
-					'hvis ikke, Skulle alltid være vist
-					'21.06.00 - Er igjen vist. En liten endring av policy som nå tillater bruken.
-					'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-					If objPas.Code1 = -32000 Then
-						' Only clinics without KjOrt change these columns. They are hidden for
-						' Code1 -32000 and shown otherwise. With KjOrt on, visibility is left as
-						' it was.
-						DV.Columns(JOURNAL1.SSCol.Tn).Visible = False
-						'col 11 = Kjok
-						DV.Columns(JOURNAL1.SSCol.Flate).Visible = False
-						DV.Columns(JOURNAL1.SSCol.Takst).Visible = False
-						'col 13
-						DV.Columns(JOURNAL1.SSCol.t).Visible = False
-						DV.Columns(JOURNAL1.SSCol.Min).Visible = False
-					Else
-						'Visible = True
-						DV.Columns(JOURNAL1.SSCol.Tn).Visible = True
-						'col 11 = Kjok
-						DV.Columns(JOURNAL1.SSCol.Flate).Visible = True
-						DV.Columns(JOURNAL1.SSCol.Takst).Visible = True
-						'col 13
-						DV.Columns(JOURNAL1.SSCol.t).Visible = True
-						DV.Columns(JOURNAL1.SSCol.Min).Visible = True
-					End If
-				End If
-				cmdPerio.Visible = False
-
-				'Nullstill disse to variablene.....
-				kjInnBet = 0
-				kjOppgjor = 0
-				DimTann()
-				fRMTotSaldo = 0
-				fRMBehSaldo = 0
-				fRMOverslag = 0
-				lBehSum.Text = ""
-				lSum.Text = ""
-				lblPatAvgSum.Text = ""
-				kjBetBel.Text = ""
-				kjOppgjBel.Text = ""
-				' Claim labels and totalFK1–3 are reset only for OpusLang 0–4.
-				Select Case OpusLang
-					Case 1, 0, 2, 3, 4
-						'feider: nullstiller overklager!
-						lblFKArvodeSum.Text = "0"
-						lblKarensVal.Text = "0"
-						lblKarensToolTip.ForeColor = Color.Black
-						toolTip.SetToolTip(lblKarensToolTip, "Karens: 0 kr / Karens65+: 0 kr")
-						totalFK1 = 0
-						totalFK2 = 0
-						totalFK3 = 0
-				End Select
-				SettTLabler()
-				Dim dateCheck As String
-				If updateFromDatabase = True Or objJr.rs Is Nothing Then
-					objJr.rs = Nothing
-					objJr.rs = New ADODB.Recordset
-					' 3 is adUseClient. A client-side cursor gives a real RecordCount, which the
-					' row checks and the over-100 test below depend on.
-					objJr.rs.CursorLocation = 3
-					objJr.rs.ActiveConnection = UpgradeSupport.AdoCon
-					'UPGRADE_WARNING: Oppsett av frmJournal virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-					Dim pas As Actor = OpusGlobal.Instance().ActiveCustomer
-					If pas.ActorType = ActorType.patient Then
-						lblFraTill.Visible = False
-						cboDato1.Visible = False
-						cboDato2.Visible = False
-						cmdSearch.Visible = False
-						chkEgenKlinikk.Visible = False
-						dateCheck = ""
-					Else
-						lblFraTill.Visible = True
-						cboDato1.Visible = True
-						cboDato2.Visible = True
-						cmdSearch.Visible = True
-						chkEgenKlinikk.Visible = True
-						' The end date is pushed one day forward so rows later on the last chosen
-						' day are included. For example, 1 Mar to 5 Mar becomes BETWEEN 1 Mar AND
-						' 6 Mar. Patients see the whole journal without a date filter.
-						dateCheck = " AND Dato BETWEEN " & DataKonv.sqlDato(cboDato1.Value, False, "") & " AND " & DataKonv.sqlDato(DateAdd(DateInterval.Day, 1, cboDato2.Value), False, "")
-					End If
-					'TVR2008: Both lines below are important!!!, even though it seems as doing the same call twice,
-					'do not delete one- they are executed at different times, with different variables set, and the correct
-					'one will be used based on time of day.
-					'NOTE: For the second call we aleady fetch the start treatment values before calculation
-					'NOTE_2: Since this can be a time consuming function two failsafes are in place in the sub/function:
-					'1. The session variable _checkStartTreatmentTVR2008 will be set irrelevant of the outcome in order to
-					'   only run the method once per session.
-					'2. The sub itself will only execute code based on a new grid (if there is a new grid or changes in the grid).
-
-					If OpusLang = 1 And Not objPas.Code1 <= 0 Then 'TVR2008: Länsförsäkringar. jf. regler på följesedel!
-						If (_checkStartTreatmentTVR2008) Then
-							CheckStartTreatmentTVR2008(False)
-						End If
-						CheckAndCalculateHighCostAmountTVR2008(False)
-					End If
-
-					If objPas.ContactType = -32000 And bUseInsurencePatient Then
-						If OpusLang = 0 Then
-							' The last argument 2 opens the text as a table name, so ADO prefixes
-							' SELECT * FROM. That is why these sources start with "Journal WHERE".
-							objJr.rs.Open("Journal WHERE PID = " & GLBPID & dateCheck & " ORDER BY Dato, ID", , 1, 3, 2)
-						ElseIf OpusLang = 4 Then
-							objJr.rs.Open("Journal WHERE PID = " & GLBPID & dateCheck & " ORDER BY Dato, ID", , 1, 3, 2)
-						Else
-							' Insurance patients under OpusLang 0 and 4 see every row. The other
-							' languages drop Kode 32000 and 32001 rows once they are invoiced
-							' (Fakturert <> 0).
-							objJr.rs.Open("Journal where PID = " & GLBPID & dateCheck & " AND NOT ((Kode = 32000 or Kode = 32001) and Fakturert <> 0) order by Dato, ID", , 1, 3, 2)
-						End If
-					ElseIf objPas.ContactType = -8 And OpusLang = 2 Then
-						' ContactType -8 under OpusLang 2 drops invoiced Kode 32004 rows.
-						objJr.rs.Open("Journal where PID = " & GLBPID & dateCheck & " AND NOT ((Kode = 32004) and Fakturert <> 0) order by Dato, ID", , 1, 3, 2)
-					Else
-						'Check if we should include TVR Seniorsedel
-						Dim tvrSeniorSedelSelect As String = ""
-						' For OpusLang 1 an extra ClaimSubmitted column is added. It is 1 when a
-						' Kode 32001 row's claim (via TVRID) or a Kode 32005 row's contract
-						' message (via RefTBID) has a submit date, otherwise 0. Files and
-						' ClaimSubmitted exist only on recordsets opened in this branch.
-						If OpusLang = 1 Then
-							tvrSeniorSedelSelect = ", (CASE WHEN J.Kode = 32001 THEN (CASE WHEN ((SELECT SubmittedDate FROM SeClaimMessage WHERE SeClaimMessageID = J.TVRID) IS NULL) THEN 0 ELSE 1 END) WHEN J.Kode = 32005 THEN (CASE WHEN ((SELECT SubmitDate FROM SeDentalCareContractMessage WHERE SeDentalCareContractMessageID = J.RefTBID) IS NULL) THEN 0 ELSE 1 END) ELSE 0 END) AS ClaimSubmitted"
-						End If
-
-						'Include files in the selection
-						If gruppeVisning <> "Tdb" Then
-							objJr.rs.Open("SELECT *, (SELECT COUNT(JOURNAL_ID) FROM lnkDentalRecordFileItem (NOLOCK) WHERE J.ID = JOURNAL_ID) AS Files" & tvrSeniorSedelSelect & " FROM Journal AS J where PID = " & GLBPID & dateCheck & " order by Dato, ID", AdoCon, 0, 3, -1)
-						Else
-							' gruppeVisning "Tdb" limits the journal to the listed Kode values.
-							objJr.rs.Open("SELECT *, (SELECT COUNT(JOURNAL_ID) FROM lnkDentalRecordFileItem (NOLOCK) WHERE J.ID = JOURNAL_ID) AS Files" & tvrSeniorSedelSelect & " FROM Journal AS J where PID = " & GLBPID & dateCheck & " and Kode in (20000, 20100, 20200, 20300, 20400, 20500, 20600, 20700, 20800, 20900, 20950, 21100, 21200, 21300, 21400, 10100, 10200) order by Dato, ID", AdoCon, 0, 3, -1)
-						End If
-
-					End If
-
-					'recalculate karence
-					'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-					If OpusLang = 1 And Not objPas.Code1 <= 0 Then 'TVR2008: Länsförsäkringar. jf. regler på följesedel!
-						' FinnBehStart gets a Clone, which has its own current record, so its
-						' navigation does not move objJr.rs.
-						FinnBehStart(objJr.rs.Clone)
-					End If
-
-				Else
-					' BOF and EOF both true means no rows; MoveFirst on an empty recordset raises
-					' an error, so it is only called when rows exist.
-					If objJr.rs.BOF And objJr.rs.EOF Then
-					Else
-						objJr.rs.MoveFirst()
-					End If
-				End If
-
-				PerformanceLogger.Instance.LogPerformance("Journal data load", "Start displaying results", "VelgFraBase")
-				If createTeeths Then
-					PerformanceLogger.Instance.LogPerformance("Journal data load", "calling create teeth", "VelgFraBase")
-					' When CreateTeeth returns False, the method runs once more with createTeeths
-					' False. updateFromDatabase falls back to its default True, so the journal is
-					' fetched again. The inner call cannot come back here, so the recursion is one
-					' level deep. Exit Sub stops this outer pass from repeating the display work.
-					If Not CreateTeeth() Then
-						PerformanceLogger.Instance.LogPerformance("Journal data load", "Recursive method call", "VelgFraBase")
-						VelgFraBase(createTeeths:=False)
-						'if called recursivly...exit
-						Exit Sub
-					End If
-				End If
-
-				'Si ifra om det er registrerte tilstander i tabellen
-				If objJr.rs.EOF <> True Then
-					_noRowsForPatient = False
-					'Sett visasTenner false
-					If chkVis1_6.CheckState = System.Windows.Forms.CheckState.Checked Then
-						visSkjult = True
-					Else
-						visSkjult = False
-					End If
-					If chkVis1_7.CheckState = System.Windows.Forms.CheckState.Checked Then
-						visTenner = True
-					Else
-						visTenner = False
-					End If
-
-					Dim startTid As System.DateTime
-					startTid = System.DateTime.Now
-
-					'UPGRADE_ISSUE: Create-metoden i objektet objJr2.rs har ikke blitt oppgradert. Klikk for å få flere detaljer.
-					If objJr2.rs.State = 0 Then
-						objJr2.rs = New ADODB.Recordset
-						PerformanceLogger.Instance.LogPerformance("Journal data load", "Load all users", "VelgFraBase")
-						'UPGRADE_WARNING: Oppsett av AdoCon virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-						objJr2.rs.Open("Select * From [user]", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-					End If
-					If objPas.ContactType = -32000 And OpusLang = 4 Then
-						' ISClaimMessage is opened and closed under the same condition
-						' (ContactType -32000 and OpusLang 4). Both checks must stay identical, or
-						' the recordset is closed while not open or left open.
-						objISClaimMessageJr.rs.Open("ISClaimMessage", , 1, 3, 2)
-					End If
-
-					Dim employeeBlId, employeeId As Long
-					employeeBlId = OpusGlobal.Instance().ActiveBusiness.BLID
-					employeeId = OpusGlobal.Instance().ActiveEmployee.ELID
-
-					Dim rows As New List(Of DataGridViewRow)
-
-					' Over 100 rows, the grid and panels stay hidden while filling. They are shown
-					' again near the end of the load.
-					If objJr.rs.RecordCount > 100 Then
-						lblInactive.Visible = False
-						Me.ToolStripContainer1.Visible = False
-						_pic2.Visible = False
-						DV.Visible = False
-					End If
-
-					PerformanceLogger.Instance.LogPerformance("Journal data load", "Perform iteration over journal rows", "VelgFraBase")
-					IterateJournalRows(rows, visTenner, employeeBlId, employeeId, kjInnUpdated, visSlettede, isPsychologistDiagnosePresent, isPsychologistTreatmentPlanned, isPsychologistTreatmentCompleted)
-
-					'Add rows to grid based on the iteration over journal rows
-					DV.Rows.Clear()
-
-					'add all rows
-					CType(DV, System.ComponentModel.ISupportInitialize).BeginInit()
-					' All rows are built first and added in one AddRange between BeginInit and
-					' EndInit rather than one Add per row.
-					DV.Rows.AddRange(rows.ToArray)
-					CType(DV, System.ComponentModel.ISupportInitialize).EndInit()
-
-					PosSS()
-
-					PerformanceLogger.Instance.LogPerformance("Journal data load", "Close user recordset", "VelgFraBase")
-					objJr2.rs.Close()
-					If objPas.ContactType = -32000 And OpusLang = 4 Then
-						objISClaimMessageJr.rs.Close()
-					End If
-
-					If Not objJr.rs.EOF Then
-						objJr.rs.MoveLast()
-					End If
-
-					'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-					If objPas.Code1 > 0 Then
-						'UPGRADE_ISSUE: Microsoft Comctl32.ListView-objektet hjelper ikke med denne funksjonaliteten. Klikk for å få flere detaljer.
-						'UPGRADE_ISSUE: ListView-metode lstTenner.ListItems.Clear har ikke blitt oppgradert. Klikk for å få flere detaljer.
-						'UPGRADE_ISSUE: Microsoft Comctl32.ListView-objektet hjelper ikke med denne funksjonaliteten. Klikk for å få flere detaljer.
-						PerformanceLogger.Instance.LogPerformance("Journal data load", "Call VisTenner", "VelgFraBase")
-						VisTenner()
-					End If
-				Else ' radcount 0
-					' An empty journal clears the grid, the tooth picture and the sums.
-					_noRowsForPatient = True
-					'Er tom, skjul alle tenner og helg
-					DV.Rows.Clear()
-					ClearPicture()
-					lBehSum.Text = ""
-					lSum.Text = ""
-				End If
-
-				'UPGRADE_WARNING: Oppsett av objWkr virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-				'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-				If objWkr.KjOrt Then
-					'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-					If objPas.KjOrt Then
-						' For a KjOrt patient at a KjOrt clinic, perio, flash, cmdStart(9) and
-						' select are turned off. Otherwise flash and select are re-enabled only
-						' with newGraphics.
-						SjekkKjOrt()
-						cmdPerio.Visible = False
-						flashButton.Enabled = False
-						cmdStart(9).Visible = False
-						'UPGRADE_ISSUE: UpDown-objektet cmdKjor hjelper ikke med denne funksjonaliteten. Klikk for å få flere detaljer.
-						selectButton.Enabled = False
-					Else
-						If newGraphics Then
-							flashButton.Enabled = True
-						End If
-						cmdStart(9).Visible = True
-						If newGraphics Then
-							'UPGRADE_ISSUE: UpDown-objektet cmdKjor hjelper ikke med denne funksjonaliteten. Klikk for å få flere detaljer.
-							selectButton.Enabled = True
-						End If
-					End If
-				End If
-
-				PerformanceLogger.Instance.LogPerformance("Journal data load", "Update filter button fonts", "VelgFraBase")
-
-				' Blue and bold marks a filter button whose rows are present in the journal.
-				If kjInnUpdated = False Then
-					chkVis1_4.ForeColor = System.Drawing.Color.Black
-					chkVis1_4.Image = ImageList2.Images(4)
-					PlannedButton.ForeColor = System.Drawing.Color.Black
-					Me.PlannedButton.Font = New System.Drawing.Font(Me.PlannedButton.Font.FontFamily, Me.PlannedButton.Font.Size, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
-
-				Else
-					chkVis1_4.ForeColor = System.Drawing.Color.Blue
-					chkVis1_4.Image = ImageList2.Images(9)
-
-					PlannedButton.ForeColor = System.Drawing.Color.Blue
-					Me.PlannedButton.Font = New System.Drawing.Font(Me.PlannedButton.Font.FontFamily, Me.PlannedButton.Font.Size, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
-				End If
-
-				If isPsychologistDiagnosePresent = False Then
-					Me.btnPsychologistDiagnose.ForeColor = System.Drawing.Color.Black
-					Me.btnPsychologistDiagnose.Font = New System.Drawing.Font(Me.PlannedButton.Font.FontFamily, Me.PlannedButton.Font.Size, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
-				Else
-					Me.btnPsychologistDiagnose.ForeColor = System.Drawing.Color.Blue
-					Me.btnPsychologistDiagnose.Font = New System.Drawing.Font(Me.PlannedButton.Font.FontFamily, Me.PlannedButton.Font.Size, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
-				End If
-
-
-				If isPsychologistTreatmentPlanned = False Then
-					Me.btnPsychologistPlanned.ForeColor = System.Drawing.Color.Black
-					Me.btnPsychologistPlanned.Font = New System.Drawing.Font(Me.PlannedButton.Font.FontFamily, Me.PlannedButton.Font.Size, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
-				Else
-					Me.btnPsychologistPlanned.ForeColor = System.Drawing.Color.Blue
-					Me.btnPsychologistPlanned.Font = New System.Drawing.Font(Me.PlannedButton.Font.FontFamily, Me.PlannedButton.Font.Size, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
-				End If
-
-				If isPsychologistTreatmentCompleted = False Then
-					Me.btnPsychologistCompleted.ForeColor = System.Drawing.Color.Black
-					Me.btnPsychologistCompleted.Font = New System.Drawing.Font(Me.PlannedButton.Font.FontFamily, Me.PlannedButton.Font.Size, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
-				Else
-					Me.btnPsychologistCompleted.ForeColor = System.Drawing.Color.Blue
-					Me.btnPsychologistCompleted.Font = New System.Drawing.Font(Me.PlannedButton.Font.FontFamily, Me.PlannedButton.Font.Size, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
-				End If
-
-				If visSlettede = True Then
-					chkVis1_6.ForeColor = System.Drawing.Color.Blue
-					DeletedButton.ForeColor = System.Drawing.Color.Blue
-					DeletedButton.Font = New System.Drawing.Font(DeletedButton.Font.FontFamily, DeletedButton.Font.Size, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
-
-				Else
-					chkVis1_6.ForeColor = System.Drawing.Color.Black
-					DeletedButton.ForeColor = System.Drawing.Color.Black
-					Me.DeletedButton.Font = New System.Drawing.Font(DeletedButton.Font.FontFamily, DeletedButton.Font.Size, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
-
-				End If
-
-				Select Case OpusLang
-					Case 1, 0, 2, 3, 4
-						PerformanceLogger.Instance.LogPerformance("Journal data load", "Application.Doevents()", "VelgFraBase")
-						' DoEvents processes pending messages, including user input, so event
-						' handlers can run in the middle of this load.
-						Application.DoEvents()
-						' 2003.02.03 - 18:53 endret.
-						' Tegn ikke inn sum, hvis det er TVR-visning:
-						'UPGRADE_WARNING: Oppsett av GlbsJrVisning virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-						If (Svensk.GlbsJrVisning = "U" Or Svensk.GlbsJrVisning = "D") And Not visTenner And Not visSkjult And chkVis2_1.CheckState = System.Windows.Forms.CheckState.Unchecked And chkVis2_2.CheckState = System.Windows.Forms.CheckState.Unchecked And chkVis2_3.CheckState = System.Windows.Forms.CheckState.Unchecked And chkVis2_4.CheckState = System.Windows.Forms.CheckState.Unchecked And chkVis2_5.CheckState = System.Windows.Forms.CheckState.Unchecked Then
-							'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-							If objPas.Code1 >= 0 Then
-								' Sums and claim labels appear only for GlbsJrVisning "U" or "D"
-								' with no extra view filters checked.
-								Select Case OpusLang
-									Case 1
-										CalculateSVTVR()
-										Me.lblKarensToolTip.Visible = True
-										Me.lblTVR2008.Visible = True
-										Me.lblTVR2008Sum.Visible = True
-									Case 2
-										Me.lblKarens.Visible = True
-										Me.lblKarensVal.Visible = True
-								End Select
-								lblPatAvg.Visible = True
-								lblPatAvgSum.Visible = True
-								lblFKArvode.Visible = True
-								lblFKArvodeSum.Visible = True
-								'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-							ElseIf objPas.ContactType = -32000 Then
-								lblPatAvgSum.Text = ""
-								lSum.Text = ""
-								lBehSum.Text = ""
-								Application.DoEvents()
-								' The "Fixed" format gives at least one digit before the decimal
-								' and exactly two after, so 1234.5 shows as "1234.50". The patient
-								' total counts only Kode > 0 rows. lSum repeats it, and lBehSum
-								' narrows it to RID = pubCID.
-								lblPatAvgSum.Text = VB6.Format(modODBC.sqlGet("SELECT SUM(Hon) FROM Journal WHERE Kode > 0 AND  PID = " & GLBPID, True, Nothing), "Fixed")
-								'Had to remove sum code as this give wrong amount - use patient average insted
-								lSum.Text = VB6.Format(lblPatAvgSum.Text, "Fixed")
-								lBehSum.Text = VB6.Format(modODBC.sqlGet("SELECT SUM(Hon) FROM Journal WHERE  Kode > 0 AND PID = " & GLBPID & " AND RID = " & pubCID, True, Nothing), "Fixed")
-								lblKarens.Visible = False
-								lblKarensVal.Visible = False
-								lblKarensToolTip.Visible = False
-								lblTVR2008.Visible = False
-								lblTVR2008Sum.Visible = False
-								lblFKArvode.Visible = False
-								lblFKArvodeSum.Visible = False
-							Else
-								If objPas.ContactType = -8 And OpusLang = 2 Then
-									lblPatAvgSum.Text = ""
-									lSum.Text = ""
-									lBehSum.Text = ""
-									Application.DoEvents()
-									' This query has no Kode filter, so it sums every row of the
-									' patient.
-									lblPatAvgSum.Text = VB6.Format(modODBC.sqlGet("select sum(Hon) from journal where PID = " & GLBPID, True, Nothing), "Fixed")
-									lSum.Text = VB6.Format(lblPatAvgSum.Text, "Fixed")
-
-									lBehSum.Text = VB6.Format(modODBC.sqlGet("select sum(Hon) from journal where   PID = " & GLBPID & " AND RID = " & pubCID, True, Nothing), "Fixed")
-								End If
-								lblKarens.Visible = False
-								lblKarensVal.Visible = False
-								lblKarensToolTip.Visible = False
-								lblTVR2008.Visible = False
-								lblTVR2008Sum.Visible = False
-								lblFKArvode.Visible = False
-								lblFKArvodeSum.Visible = False
-							End If
-
-						Else
-							'UPGRADE_WARNING: Oppsett av GlbsJrVisning virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-							If (Svensk.GlbsJrVisning = "P") Then
-								Select Case OpusLang
-									Case 1, 3
-										lblKarens.Visible = False
-										lblKarensVal.Visible = False
-										lblKarensToolTip.Visible = False
-										lblTVR2008.Visible = False
-										lblTVR2008Sum.Visible = False
-										lblFKArvode.Visible = False
-										lblPatAvg.Visible = False
-										lblFKArvodeSum.Visible = False
-										lblPatAvgSum.Visible = False
-									Case 0, 4
-										lblKarens.Visible = False
-										lblKarensVal.Visible = False
-										lblKarensToolTip.Visible = False
-										lblTVR2008.Visible = False
-										lblTVR2008Sum.Visible = False
-										lblFKArvode.Visible = True
-										lblPatAvg.Visible = True
-										lblFKArvodeSum.Visible = True
-										lblPatAvgSum.Visible = True
-									Case 2
-										lblKarens.Visible = True
-										lblKarensVal.Visible = True
-										lblKarensToolTip.Visible = False
-										lblTVR2008.Visible = False
-										lblTVR2008Sum.Visible = False
-										lblFKArvode.Visible = True
-										lblPatAvg.Visible = True
-										lblFKArvodeSum.Visible = True
-										lblPatAvgSum.Visible = True
-								End Select
-
-							Else
-								lblKarens.Visible = False
-								lblKarensVal.Visible = False
-								lblKarensToolTip.Visible = False
-								lblTVR2008.Visible = False
-								lblTVR2008Sum.Visible = False
-								lblFKArvode.Visible = False
-								lblPatAvg.Visible = False
-								lblFKArvodeSum.Visible = False
-								lblPatAvgSum.Visible = False
-							End If
-						End If
-					' For OpusLang values outside 0–4 only the left buttons are set.
-					' SettKnapper(6) is used when Code1 < 0. Otherwise iVenstreKnapp is used, with
-					' 0 meaning 5.
-					Case Else
-						'Denne ligger for å unngå slotten av objPas
-						'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-						If objPas.Code1 < 0 Then
-							SettKnapper(6)
-						Else
-							If iVenstreKnapp = 0 Then
-								SettKnapper(5)
-							Else
-								SettKnapper(iVenstreKnapp)
-							End If
-						End If
-				End Select
-				PerformanceLogger.Instance.LogPerformance("Journal data load", "Call ResizeTeethBoxes", "VelgFraBase")
-				ResizeTeethBoxes()
-				PerformanceLogger.Instance.LogPerformance("Journal data load", "ResizeTeethBoxes done", "VelgFraBase")
-
-				'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-				If OpusLang = 0 And objPas.Code1 > 0 Then
-					Dim sok, reg As Boolean
-					Dim nomeldt As Boolean
-					' With iVenstreKnapp 3 the counts are skipped and the cmdStart(10) image is
-					' left as it was. Otherwise it resets to image 6 and becomes image 7 when any
-					' application or claim count is above 0.
-					If iVenstreKnapp <> 3 Then
-						cmdStart(10).Image = ImageList1.Images(6)
-						If AntallTSoknader(False, False, False, False, pubCID, GLBPID, Norsk.OpusNRefType.Ingen, True, False) > 0 Then
-							sok = True
-						End If
-						If AntallTRegninger(False, True, False, pubCID, GLBPID, False, True, Norsk.LinjeTyper.IkkeTilbakefort) > 0 Then
-							nomeldt = True
-						End If
-						If AntallTRegninger(False, False, False, pubCID, GLBPID, False, True, Norsk.LinjeTyper.IkkeTilbakefort) > 0 Then
-							reg = True
-						End If
-					End If
-
-					If sok Then
-						If reg Or nomeldt Then
-							cmdStart(10).Image = ImageList1.Images(7)
-						Else
-							cmdStart(10).Image = ImageList1.Images(7)
-						End If
-					Else
-						If reg Or nomeldt Then
-							cmdStart(10).Image = ImageList1.Images(7)
-						End If
-					End If
-					'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-				ElseIf OpusLang = 4 And objPas.Code1 > 0 Then
-					Dim sok, reg As Boolean
-					Dim nomeldt As Boolean
-					If iVenstreKnapp <> 3 Then
-						cmdStart(10).Image = ImageList1.Images(6)
-
-						' Same image rule for OpusLang 4, using the modIslandsk counts.
-						If modIslandsk.AntallTSoknaderIs(False, False, False, False, pubCID, GLBPID, Norsk.OpusNRefType.Ingen, True, False) > 0 Then
-							sok = True
-						End If
-						If modIslandsk.AntallTRegningerIs(False, True, False, pubCID, GLBPID, False, True) > 0 Then
-							nomeldt = True
-						End If
-						If modIslandsk.AntallTRegningerIs(False, False, False, pubCID, GLBPID, False, True) > 0 Then
-						End If
-					End If
-
-					If sok Then
-						If reg Or nomeldt Then
-							cmdStart(10).Image = ImageList1.Images(7)
-						Else
-							cmdStart(10).Image = ImageList1.Images(7)
-						End If
-					Else
-						If reg Or nomeldt Then
-							cmdStart(10).Image = ImageList1.Images(7)
-						End If
-					End If
-
-				End If
-
-				DV.Enabled = True
-				DV.Visible = True
-				_pic2.Visible = True
-				' Shrinking and restoring the height by one pixel puts the grid through a resize
-				' with no net size change, so it lays out again after being hidden.
-				DV.Height = DV.Height - 1
-				DV.Height = DV.Height + 1
-				Me.ToolStripContainer1.Visible = True
-				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-
-				'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-				If OpusLang = 1 And objPas.Code1 > 0 Then
-					PerformanceLogger.Instance.LogPerformance("Journal data load", "Display treatment start warning", "VelgFraBase")
-					' The warning runs after the grid is visible again and the wait cursor is
-					' cleared.
-					WarnAboutTreatmentStartDateTVR2008(GLBPID)
-				End If
-				'UPGRADE_WARNING: Oppsett av objPas virkemåte endret ved oppgradering til VB.NET. Klikk for å få flere detaljer.
-				If objPas.Code1 >= 0 Then
-					velgFraBaseExecuted = True
-					PerformanceLogger.Instance.LogPerformance("Journal data load", "Call Reload graphics", "VelgFraBase")
-					ReloadGraphics()
-				End If
-
-				' The column width is 64 either way; only the header text depends on Code1.
-				If objPas.Code1 = -32000 Then
-					DV.Columns(JOURNAL1.SSCol.Technical).HeaderText = "Status"
-					DV.Columns(JOURNAL1.SSCol.Technical).Width = 64
-				Else
-					DV.Columns(JOURNAL1.SSCol.Technical).HeaderText = LoadResString(3389)
-					DV.Columns(JOURNAL1.SSCol.Technical).Width = 64
-				End If
-
-				' A focus failure is ignored so it cannot send a finished load into HandleError.
-				Try   'Added to prevent possible error
-					DV.Focus()
-				Catch ex As Exception
-				End Try
-				firstTimeLoad = False
-			Catch ex As Exception
-				' Controls disabled or hidden earlier in the load stay that way when an exception
-				' reaches here.
-				HandleError(ex)
-			End Try
-		End If
-	End Sub
-
-    ' From Journal.frm.3.vb; waits for: 'VelgFraBase' is not declared. It may be inaccessible due to its protection level.
-    ''' <summary>
-    ''' Signs every unsigned entry of the current patient that the logged-in worker owns, after a
-    ''' write-access check and a yes/no confirmation. Entries owned by other workers, or whose
-    ''' status is outside U, D, F and T, are left unsigned.
-    ''' </summary>
-    Private Sub SignAllLines(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        Dim sWhere As String
-        Dim myRows As Integer
-        ' Holds a row count. A count above 32767 makes CShort throw, which goes to HandleError and
-        ' signs nothing.
-        Dim lAntJRLN As Short
-        Try
-
-            'Check if write access
-            If Not (UpgradeSupport.CheckPassword(UpgradeSupport.OPUS_PW_Type.cPW_Worker, -1, "-1", -1, "-1") = True) Then
-                Exit Sub
-            End If
-
-
-            ' This filter must stay identical to the WHERE clause of the UPDATE below. Otherwise
-            ' the number shown in the question would not match the rows that actually get signed.
-            lAntJRLN = CShort(modODBC.sqlGetNumber("SELECT Count(*) FROM Journal WHERE Journal.SignDato IS Null AND " & "(Journal.Status IN ('U','D','F','T'))  AND Journal.BID = " & UpgradeSupport.pubWID & " AND PID = " & UpgradeSupport.objPas.ActorID, True, Nothing))
-            ' With zero unsigned entries, no question is shown and nothing is written.
-            If lAntJRLN > 0 Then
-
-                'Check if user want to sign all journalnotes
-                If UI.General.UserMessage.ShowQuestion(String.Format(LoadResString("Journal_SignAllLines"), lAntJRLN, UpgradeSupport.objWkr.WkrFullName)) = DialogResult.Yes Then
-                    ' Stamps the signing date with the current time and records the current worker
-                    ' as signer. The filter repeats the count query: same statuses, same worker,
-                    ' same patient.
-                    sWhere = "UPDATE Journal SET Journal.SignDato = " & DataKonv.sqlDato(Now, False, "") _
-                    & " , Journal.SBID = " & UpgradeSupport.pubWID _
-                    & " WHERE Journal.SignDato IS Null AND " & "(Journal.Status IN ('U','D','F','T')) AND " & "Journal.BID = " & UpgradeSupport.pubWID & " AND PID = " & UpgradeSupport.objPas.ActorID
-                    myRows = 0
-                    ' The outcome of the update is kept on JOURNAL1.GLBJrOppdatert.
-                    JOURNAL1.GLBJrOppdatert = modODBC.sqlExecute(sWhere, myRows, True)
-                    ' Runs only after the user answered yes and the update has been executed.
-                    Call VelgFraBase(True, False)
-                End If
-            End If
-
-
-        Catch ex As Exception
-            ' An exception from the count, the update or the reload ends up here and is not
-            ' rethrown.
-            HandleError(ex)
-        End Try
-
-    End Sub
-
     ' From Journal.frm.3.vb; waits for: 'GetSeFKResponseMessageByID' is not a member of 'DentalWebService'.
 	''' <summary>
 	''' Shows the stored XML reply linked to the current row through its RefTBID. The form opens
@@ -6358,74 +2458,6 @@ Partial Public Class Journal
 		e.Printout = BusinessLogic.EventArg.OpenView.DynamicPrintouts.CreateNewAdverseReport
 		BusinessLogic.Coordinators.MessageBroker.Instance.PostMessage(Me, e, BusinessLogic.Coordinators.MessageQueues.OpenView)
 	End Sub
-
-    ' From Journal.frm.4.vb; waits for: 'NeedsNoSjukraAdjustment' is not a member of 'modIslandsk'.
-    Private Sub ValidateIsCompensation()
-
-        Dim opg As OpusGlobal = OpusGlobal.Instance()
-        Dim Adjuster As New BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra.SjukraCompensationAdjuster(opg.LoginInfo.ConnectionString)
-
-        Dim rows = Adjuster.GetUnInvoicedLines(opg.ActiveCustomer.ActorID, opg.ActiveBusiness.BLID)
-
-        If Not rows.Any Then
-            OPUS.UI.General.UserMessage.ShowInformation(Me, "No lines to validate")
-            Exit Sub
-        End If
-        Dim sjukraService = New BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra.SjukraService(OpusGlobal.Instance().ActiveBusiness.ActorID, 600)
-
-        If Not sjukraService.CheckSjukraConnection() Then
-            OPUS.UI.General.UserMessage.ShowInformation(Me, "Can not connect to Sjukra. Check that you have a working internet connection, and that there are no service outages at sjukra")
-            Exit Sub
-        End If
-
-        Dim invalidRows As New List(Of BusinessLogic.Entities.Sjukra.SjukraValidationResult), validRows As New List(Of BusinessLogic.Entities.Sjukra.SjukraValidationResult)
-
-        For Each row In rows
-            ' Only lines treated within the last 14 days are checked. A line treated on the 1st is
-            ' still checked on the 15th but skipped from the 16th, with no message.
-            If row.TreatmentDate.AddDays(14).Date >= Date.Now.Date Then
-                Dim v = sjukraService.ValidateTreatementCompensation(row)
-                ' These results are adjusted without asking the user. Only the rows caught by
-                ' NeedsAdjustment below need a confirmation.
-                If modIslandsk.NeedsNoSjukraAdjustment(v, row) Then
-                    invalidRows.Add(v)
-                    v.PatientClass = OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs.NoSjukra.ToString()
-                ElseIf modIslandsk.NeedsAdjustment(v, row) Then
-                    ' The user is asked once per row. Answering No leaves that row's compensation
-                    ' as it is.
-                    If UserMessage.ShowQuestion(Me, "The row is not valid according to Sjukra. Do you want to adjust the compensation amount to match the amount specified by Sjukra?") =
-                        System.Windows.Forms.DialogResult.Yes Then
-                        validRows.Add(v)
-                    End If
-                End If
-            End If
-
-        Next
-
-        ' This adjustment is outside the Try, so a failure here goes to the caller and the
-        ' confirmed rows below are not adjusted.
-        If invalidRows.Count > 0 Then
-
-            Adjuster.AdjustClaimAmount(invalidRows)
-            OPUS.UI.General.UserMessage.ShowInformation(Me, String.Format(ProjectResources.FAKTKVIT_SjukraEalmRowsAutoChanged, invalidRows.Count))
-
-        End If
-
-        If validRows.Count > 0 Then
-            Try
-
-                Adjuster.AdjustClaimAmount(validRows)
-                OPUS.UI.General.UserMessage.ShowInformation(Me, "The compensation of the treatments were updated.")
-
-            Catch ex As Exception
-
-                Dim errorMessage = String.Format("The compensation was not updated. The following error occured: {0}", ex)
-
-                UserMessage.ShowError(Me, errorMessage)
-
-            End Try
-        End If
-    End Sub
 
     ' From Journal.frm.vb; waits for: 'GetInvoiceRowFromID' is not a member of 'InvoiceExportController'.
     ''' <summary>
@@ -7549,63 +3581,6 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From JournalProcedures.vb; waits for: 'mSurgeryEpicrisis_Click' is not declared. It may be inaccessible due to its protection level.
-    ''' <summary>
-    ''' Only F2 is handled; other keys are ignored.
-    ''' </summary>
-    Private Sub Journal_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
-        Try
-            Select Case e.KeyCode
-                Case Keys.F2
-                    mSurgeryEpicrisis_Click(sender, e)
-            End Select
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    ' From RALLAVIK/Original/Journal.2.vb; waits for: 'IsActiveCustomerLocked' is not declared. It may be inaccessible due to its protection level.
-    Private Sub Journal_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
-
-            IsActiveCustomerLocked()
-
-            'Sjekker tilgang her hver gang Journal gjenåpnees
-            Dim globalInst As OpusGlobal = OpusGlobal.Instance()
-
-            If (PermissionProvider.HasAccess(
-                   OpusGlobal.Instance.Permission, Main.Entity.JOURNAL, Main.Permission.VIEW)) Then
-
-                If (globalInst.HasAccessToActiveCustomer() = False) Then
-                    If (HasUserAccessToPatient(sender, e) = False) Then
-                        If (globalInst.ActiveCustomer.RespEmployee_ID <> globalInst.ActiveEmployee.ActorID) Then
-                            UserMessage.ShowError(UpgradeSupport.LoadResString("strJournalPermissionToSelectPatient"))
-                        Else
-                            UserMessage.ShowError(UpgradeSupport.LoadResString("strJournalPermissionToOpenDenied"))
-                        End If
-                        Me.Close()
-                        Exit Sub
-                    End If
-                End If
-            Else
-                UserMessage.ShowError(UpgradeSupport.LoadResString("strJournalPermissionToOpenDenied"))
-                Me.Close()
-            End If
-    End Sub
-
-    ' From RALLAVIK/Original/Journal.2.vb; waits for: 'ResetFilters' is not declared. It may be inaccessible due to its protection level.
-    Private Sub ResetAllFiltersButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        'Ikke reset filter på lønnsart ved resett av alle andre filtre.
-        Status1.MtBackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
-        Status1.MtTag = ""
-        mtFilterButton.CheckState = CheckState.Unchecked
-
-        ResetFilters()
-
-        gruppeVisning = ""
-        JusterHori()
-
-        VelgFraBase(True, False)
-    End Sub
-
     ' From RALLAVIK/Original/Journal.2.vb; waits for: 'LockType' is not declared. It may be inaccessible due to its protection level.
     Private Sub mLockLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
@@ -7650,7 +3625,7 @@ Partial Public Class Journal
         End Try
     End Sub
 
-    ' From RALLAVIK/Original/Journal.2.vb; waits for: Too many arguments to 'Private Sub JournalStatus1_TreatmentSelected(sender As Object, e As Integer())'.
+    ' From RALLAVIK/Original/Journal.2.vb; waits for: Type 'SurfaceCollection2' is not defined.
     Private Sub macroMenu_Click(ByVal treatmentData As List(Of MacroTreatmentData))
 
         diagnoseCheckedForMacro = False
@@ -7687,77 +3662,6 @@ Partial Public Class Journal
         OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
     End Sub
 
-    ' From RALLAVIK/Original/Journal.vb; waits for: 'PUB_HTARIF' is not declared. It may be inaccessible due to its protection level.
-    Private Function RevInfridd(ByVal lngJRID As Integer, ByVal FaktID As Integer) As Boolean
-        If UserMessage.ShowWarningQuestion(Me, LoadResString(9126)) = Windows.Forms.DialogResult.Yes Then
-            Dim rsB As Recordset = New Recordset
-            Dim strSQLQuery As String
-            rsB.Open("Select PID, Bel, RestBel,Betalt from betaling where ID = " & FaktID, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
-            If Not rsB.EOF Then
-                'UTVIDET 16.08.2012: Medlemskontingent
-                'Hent summen av hoved- og tilleggstarifer for en pid for valgt faktura:
-                Dim rsC As Recordset = New Recordset
-                strSQLQuery = "SELECT SUM(Hon) AS TotalAmount FROM Journal WHERE Kode IN (3200, " & PUB_HTARIF & ", " & PUB_TTARIF_1 & ", " & PUB_TTARIF_2 & ", " & PUB_TTARIF_3 & ") And PID = " & rsB.Fields("PID").Value & " And FaktID = " & FaktID
-                rsC.Open(strSQLQuery, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
-
-                Dim dblTheHonoar As Double
-                If Not rsC.EOF Then
-                    ' SUM gives NULL when no rows match, so the total then stays 0.
-                    If Not IsDBNull(rsC.Fields("totalamount").Value) Then
-                        dblTheHonoar = rsC.Fields("totalamount").Value
-                    End If
-                End If
-                rsC.Close()
-                rsC = Nothing
-                'slutt på medlemskontingent-utvidelsen 16.08.2012
-
-                rsB.Fields("RestBel").Value = rsB.Fields("Bel").Value + dblTheHonoar
-                If rsB.Fields("RestBel").Value > 0 Then
-                    rsB.Fields("Betalt").Value = False
-                End If
-                rsB.Update()
-
-                RevInfridd = True
-            Else
-                ErrMod.ErrFantIkke()
-            End If
-            modFaktura.DeleteDivisionPayment(lngJRID)
-
-            rsB.Close()
-            rsB = Nothing
-        End If
-    End Function
-
-    ' From Journal.10.vb; waits for: 'VelgFraBase' is not declared. It may be inaccessible due to its protection level.
-    Private Sub Status1_TnLClick1(ByVal sender As System.Object, ByVal e As AxStatusCtrl.__Status_TnLClickEvent) Handles Status1.TnLClick
-        ' visTann is 0 when no tooth is highlighted. Any earlier highlight is cleared first, so at
-        ' most one tooth is red at a time.
-        If visTann > 0 Then Status1.SetTnLBackColor(visTann, CInt(-2147483633))
-        ' Clicking the highlighted tooth again turns the highlight off.
-        If visTann = e.index Then
-            visTann = 0
-        Else
-            visTann = CShort(e.index)
-            Status1.SetTnLBackColor(visTann, ColorTranslator.ToOle(Color.Red()))
-        End If
-        System.Windows.Forms.Application.DoEvents()
-        VelgFraBase(True, False)
-        OpusGlobal.Instance.DoRefreshDentalForms(Me, True, False)
-    End Sub
-
-    ' From Journal.12.vb; waits for: 'GetEPrescriptionsInUse' is not declared. It may be inaccessible due to its protection level.
-    Private Function GetEPrescriptions() As List(Of Prescription)
-        Dim allEprescriptions As List(Of Prescription) = GetEPrescriptionsInUse()
-
-        ' An empty list becomes Nothing, so callers see the same value for "no prescriptions" and
-        ' "could not read".
-        If allEprescriptions IsNot Nothing AndAlso allEprescriptions.Count > 0 Then
-            Return allEprescriptions
-        Else
-            Return Nothing
-        End If
-    End Function
-
     ' From Journal.14.vb; waits for: 'FilesColPopup_GeneralJournalRecord' is not declared. It may be inaccessible due to its protection level.
     Private Sub FilesColPopup()
 
@@ -7772,7 +3676,7 @@ Partial Public Class Journal
         End If
     End Sub
 
-    ' From Journal.16.vb; waits for: InitNyJrLn (in this piece; it waits for frmJrLinje and the rest its comment names).
+    ' From Journal.16.vb; waits for: Too many arguments to 'Private Sub InitNyJrLn(HovedKode As Short, TilleggsKode As Short,
     ''' <summary>
     ''' Builds a journal line for the marked teeth and surfaces and code HovedKode. It validates the
     ''' selection and recent documentation, and runs any dialog the code needs. The line is then
@@ -7788,139 +3692,412 @@ Partial Public Class Journal
         InitNyJrLn(HovedKode, TilleggsKode, arrSurfaceIndex, bVelgFraBase, CodeY, TreatmentGUID, checkIfToothOrSurfaceSelectedForMacro, NumberOfTreatments, refDate)
     End Sub
 
-    ' From Journal.18.vb; waits for: 'InsertRecOrthoTreatContInRet' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuRecOrthoTreatContInRet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-        InsertRecOrthoTreatContInRet()
-
-    End Sub
-
-    ' From Journal.19.vb; waits for: 'VelgFraBase' is not declared. It may be inaccessible due to its protection level.
-    Public Sub OpenDeviation(ByVal journalId As Integer)
-        Dim opendeviationEventArgs As New OpenDeviationEventArgs(journalId)
-        MessageBroker.Instance.PostMessage(Me, opendeviationEventArgs, MessageQueues.General)
-        ' Saved is read as soon as PostMessage returns. The handler must therefore have set it by
-        ' then, or no row is written.
-        If opendeviationEventArgs.Saved Then
-            Dim rsDB As New ADODB.Recordset
-            rsDB.Open("SELECT TOP 1 * FROM Journal WHERE ID = " & journalId, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
-            ' Replaces the whole text of the existing row with the deviation text.
-            rsDB.Fields("Tekst").Value = "Avvikelse registrerad. " & opendeviationEventArgs.DeviationText
-            rsDB.Update()
-            rsDB.Close()
-            VelgFraBase(True, False)
+    ' From Journal.17.vb; waits for: 'macroMenu_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub TreatmentMakroSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.TreatmentMakroSelected
+        ' e(2) carries the display mode and e(0) the treatment group. Macros are offered only in
+        ' Maintenance or Planning mode.
+        If InCorrectDisplayModeForMacro(CType(e(2), DisplayMode)) = False Then
+            Return
         End If
-    End Sub
 
-    ' From Journal.19.vb; waits for: 'VelgFraBase' is not declared. It may be inaccessible due to its protection level.
-    Public Sub NewDeviation()
-        ' Journal ID 0 opens the deviation view for a new deviation, not an existing one.
-        Dim opendeviationEventArgs As New OpenDeviationEventArgs(0)
-        MessageBroker.Instance.PostMessage(Me, opendeviationEventArgs, MessageQueues.General)
-        If opendeviationEventArgs.Saved Then
-            Dim deviationController As New BusinessLogic.Controllers.DeviationController
+        Dim macroController As MacroController = New MacroController
+        ' The codes are kept in a field so they are still available after this handler returns.
+        _macroCodes = e
 
-            Dim rsDB As New ADODB.Recordset
-            rsDB.Open("SELECT TOP 1 * FROM Journal WHERE 0=1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
-            rsDB.AddNew()
-            rsDB.Fields("Tekst").Value = "Avvikelse registrerad: " & opendeviationEventArgs.DeviationText
-            rsDB.Fields("BID").Value = pubWID
-            rsDB.Fields("RID").Value = pubCID
-            rsDB.Fields("PID").Value = GLBPID
-            rsDB.Fields("Dato").Value = Now
-            rsDB.Fields("Kode").Value = CShort(22701)
-            rsDB.Fields("Hon").Value = 0
-            rsDB.Fields("Status").Value = "U"
-            rsDB.Fields("User_ID").Value = OpusGlobal.Instance.ActiveUser.UserID
-            rsDB.Fields("Fakturert").Value = 1
-            rsDB.Update()
-            ' The generated ID must be read after Update and before Close. SetRecordID below needs
-            ' it to link the deviation to this journal row.
-            Dim recid As Integer = IkkeNullTall(rsDB.Fields("ID").Value)
-            rsDB.Close()
-            deviationController.SetRecordID(opendeviationEventArgs.DeviationGUID, recid)
-            VelgFraBase(True, False)
+        Dim macroId As String = OpusGlobal.Instance().Setting.GetSetting(8001, CInt(TreatmentListTypeEnum.Present)).ToString()
+        Dim guidMacroID As Guid = Guid.Empty
+        ' A missing or unparseable setting leaves Guid.Empty, which is handled as "no treatment
+        ' list selected".
+        Guid.TryParse(macroId, guidMacroID)
+
+        If guidMacroID = Guid.Empty Then
+            UserMessage.ShowWarning(BusinessLogic.Properties.Resources.MacroController_NoTreatmentListSelected)
+            Return
         End If
+
+        ctxMacro = macroController.GetContextMenu(guidMacroID, CType(_macroCodes(0), BusinessLogic.Enums.TreatmentGroupEnum), AddressOf macroMenu_Click)
+        ' The menu opens at the cursor, converted from screen to form coordinates.
+        ctxMacro.Show(Me, PointToClient(New Drawing.Point(Windows.Forms.Control.MousePosition.X, Windows.Forms.Control.MousePosition.Y)))
+
     End Sub
 
-    ' From Journal.4.vb; waits for: 'VelgFraBase' is not declared. It may be inaccessible due to its protection level.
-    Private Sub cmdFinn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFinn.Click
-        VelgFraBase(True, False)
-    End Sub
+    ' From Journal.18.vb; waits for: 'SlettLinje' is not declared. It may be inaccessible due to its protection level.
+    ''' <summary>
+    ''' Builds the row menu from the record state, shows it, and then acts on the choice that the
+    ''' menu handlers leave in GLBLong.
+    ''' </summary>
+    Private Sub DailyNoticePopup()
 
-    ' From Journal.5.vb; waits for: 'cmdStart_Action' is not declared. It may be inaccessible due to its protection level.
-    Private Sub cmdStart_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdStart.MouseUp
-        If TypeOf sender Is OpusButton Then
-            Dim button As OpusButton = CType(sender, OpusButton)
-            Select Case button.Name
-                Case "_cmdStart_10"
-                    ' _cmdStart_10 stays disabled while its action runs, so it cannot be started
-                    ' again until the action returns.
-                    _cmdStart_10.Enabled = False
-                    cmdStart_Action(sender, e)
-                    _cmdStart_10.Enabled = True
-                Case Else
-                    cmdStart_Action(sender, e)
-            End Select
-        Else
-            ' Senders that are not OpusButton go straight to the action.
-            cmdStart_Action(sender, e)
-        End If
-    End Sub
+        Dim msg As String
 
-    ' From Journal.8.vb; waits for: 'ClearRoundingAmount' is not declared. It may be inaccessible due to its protection level.
-    Private Function RevInnbet(ByRef lngJRID As Integer, ByRef FaktID As Integer) As Boolean
-        ' Reversals must go newest first: any later row (higher ID) on the same invoice with Kode
-        ' 2200 and CodeY 2 blocks this one.
-        If sqlGet("SELECT COUNT(ID) FROM Journal WHERE " & _
-                       "FaktID = " & FaktID & " AND Kode = 2200 AND CodeY = 2 AND ID > " & lngJRID & ";", True, Nothing) > 0 Then
-            'UPGRADE_NOTE: Warning was converted to a message box. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="2EED02CB-5C0E-4DC1-AE94-4FAA3A30F51A"'
-            ShowWarning(Me, ProjectResources.Journal_RemoveRegressInOrderMsg)
-            Return False
-        End If
-        ' Answering No returns False with nothing changed.
-        If ShowWarningQuestion(Me, LoadResString(4042)) = System.Windows.Forms.DialogResult.Yes Then
-            ' This runs, and saves its voided rounding lines, before the invoice row is read, so
-            ' those lines stay voided even when that row is missing below.
-            Dim PlusTransfer As Double = ClearRoundingAmount(FaktID, IkkeNullTall(objJr.rs("BetID").Value))
-            Dim RsBet As New ADODB.Recordset
-            RsBet.Open("Select RestBel,Betalt from betaling where ID = " & FaktID, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-            If RsBet.EOF = False Then
-                ' Example: RestBel 200, Hon -300 and PlusTransfer 0.50 give 200 - (-300) - 0.50 =
-                ' 499.50.
-                RsBet.Fields("RestBel").Value = RsBet.Fields("RestBel").Value - objJr.rs.Fields("Hon").Value - PlusTransfer
-                ' Betalt becomes True only when the new RestBel is exactly 0.
-                RsBet.Fields("Betalt").Value = (RsBet.Fields("RestBel").Value = 0)
-                RsBet.Update()
-            Else
-                Call ErrFantIkke()
+        Dim objForm As System.Windows.Forms.Form
+        Dim scriptText As String
+        ' meny ... for skredder.
+
+        SetAllMenuesVisibleFalse()
+
+        mnuAterforJournal.Visible = True
+
+        ' Signed rows never get edit options; only "Tilbakefør journal" stays visible for them.
+        If objJr.rs.Fields("SignDato").Value Is System.DBNull.Value Then
+            If objJr.rs.Fields("Status").Value = "U" Then
+                mnuSignJournal.Visible = True
             End If
 
-            ' Reached whether or not the invoice row was found, and the function then returns
-            ' True.
-            Call modFaktura.DeleteDivisionPayment(lngJRID, Nothing)
-
-            RevInnbet = True
-            RsBet.Close()
-            RsBet = Nothing
+            ' Delete and edit are only offered while Dato is less than 14 days old, measured from
+            ' the current time. For example, a row dated 15 days ago shows none of these items.
+            If objJr.rs.Fields("Dato").Value > Now.AddDays(-14) Then
+                mSlett.Visible = True
+                mEndreBeh.Visible = True
+                mAEndre.Visible = True
+                mAEndreTekst.Visible = True
+                If objJr.rs.Fields("Status").Value = "U" Or _
+                                    objJr.rs.Fields("Status").Value = "STU" Then
+                    ' Changing treatment time is only offered for status "U" or "STU".
+                    mAEndreBehTid.Visible = True
+                End If
+            End If
         End If
-    End Function
+
+        ' Control.MousePosition is in screen coordinates, so it is converted to coordinates
+        ' relative to the form before the menu is shown.
+        mJrGrid.Show(Me, PointToClient(New System.Drawing.Point(Control.MousePosition.X, Control.MousePosition.Y)))
+
+        ' This lets the menu click handlers run and set GLBLong before it is read below.
+        System.Windows.Forms.Application.DoEvents()
+        If GLBLong <> 0 Then
+            Select Case GLBLong
+
+                Case 1
+
+                    ' GLBLong is cleared first so that a later popup does not repeat this action.
+                    GLBLong = 0
+
+                    msg = ""
+                    Dim selectedRowCount As Integer
+
+                    ' A row counts as selected when its Tag is True. The preview text in the
+                    ' question is only used when exactly one row is selected.
+                    For Each row As DataGridViewRow In DV.Rows
+                        If row.Tag = True Then selectedRowCount += 1
+                    Next
+
+                    If selectedRowCount = 1 Then
+
+                        scriptText = GetShortText(
+                        IkkeNull(objJr.rs.Fields("Tekst").Value).ToString(), 15)
+                        If scriptText <> "" Then
+                            msg = String.Format(LoadResString("str9464"), scriptText)
+                        Else
+                            msg = LoadResString("str4071")
+                        End If
+                    Else
+                        msg = LoadResString("str4071")
+                    End If
+
+
+                    If UserMessage.ShowWarningQuestion(Me, msg) = System.Windows.Forms.DialogResult.Yes Then
+                        SlettLinje()
+                    End If
+
+                Case 2
+                    GLBLong = 0
+                    Dim RadStatus As String
+
+                    RadStatus = CStr(IkkeNull(objJr.rs.Fields("Status").Value))
+                    ' Another employee's row is refused unless its status is "STU" or "STD"; rows
+                    ' with those two statuses can be edited by anyone.
+                    If (objJr.rs.Fields("BID").Value <> pubWID) And (RadStatus <> "STU" And RadStatus <> "STD") Then
+                        UserMessage.ShowInformation(Me, LoadResString(4105))
+                        Exit Sub
+                    Else
+                        Select Case RadStatus
+                            ' Any status not listed here silently opens nothing.
+                            Case "F", "D", "T", "P", "U", "STF", "STD", "STT", "STP", "STU"
+                                objForm = New frmEndreJrTxt
+                                objForm.ShowDialog()
+                        End Select
+                    End If
+                Case 4
+
+                    GLBLong = 0
+                    Dim RadStatus As String
+
+                    RadStatus = CStr(IkkeNull(objJr.rs.Fields("Status").Value))
+                    If (objJr.rs.Fields("BID").Value <> pubWID) And (RadStatus <> "STU" And RadStatus <> "STD") Then
+                        UserMessage.ShowInformation(Me, LoadResString(4105))
+                        Exit Sub
+                    Else
+                        Dim frm As New frmEndreJrTn()
+                        frm.ShowDialog()
+                    End If
+                Case 3
+
+                Case 14
+
+                    If UserMessage.ShowQuestion(LoadResString("str4117")) = Windows.Forms.DialogResult.Yes Then
+
+
+                        Dim jrID As Long = objJr.rs.Fields("ID").Value
+                        ' The 2008 rule set is chosen only when InsuranceSystem is exactly 200807.
+                        Dim vis2008RegelVerk As Boolean = objJr.rs.Fields("InsuranceSystem").Value = 200807
+                        Dim result = pAterforJournal(jrID, vis2008RegelVerk, 0, Nothing, -1)
+
+                        ' On a failed reset, nothing is audited and the grid is not reloaded.
+                        If result = False Then
+                            Exit Sub
+                        End If
+
+                        Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
+                                      CType(jrID, Integer), 0, _
+                                      clsAudit.AuditType.Update, clsAudit.AuditEvent.ResetDentalRecord, clsAudit.AuditSeverity.High, "Reset Record PatientID " & GLBPID, False)
+
+                        ' A successful reset also leaves without reaching VelgFraBase.
+                        Exit Sub
+
+                    End If
+
+                Case 24
+                    GLBLong = 0
+
+                    ' Only the employee who owns the row may change its treatment date, with no
+                    ' status exception.
+                    If objJr.rs.Fields("BID").Value <> pubWID Then
+
+                        UserMessage.ShowInformation(Me, LoadResString(4105))
+                        Exit Sub
+                    End If
+
+                    'Check if Status is Rolled Back
+                    If (RolledBackRecord(CInt(objJr.rs.Fields("ID").Value), Nothing)) Then
+
+
+                        ' GLBDate is how the date dialog receives its starting value. It falls
+                        ' back to Dato when BehDato is empty.
+                        If Not IsDBNull(objJr.rs.Fields("BehDato").Value) Then
+                            GLBDate = CDate(objJr.rs.Fields("BehDato").Value)
+                        Else
+                            GLBDate = CDate(objJr.rs.Fields("Dato").Value)
+                        End If
+
+                        Dim Form_frmJrBehTid_1 As New frmJrBehTid
+
+                        Form_frmJrBehTid_1.jrDato = objJr.rs.Fields("Dato").Value
+                        Form_frmJrBehTid_1.cmdIdag.Visible = False
+                        ' The delete button lets the dialog clear the date; clearing comes back in
+                        ' GLBDate as OADate -1.
+                        Form_frmJrBehTid_1.cmdDelete.Visible = True
+
+                        Form_frmJrBehTid_1.ShowDialog()
+
+                        ' OADate 0 means no change. OADate -1 writes DBNull into BehDato. Any
+                        ' other date is stored as is.
+                        If GLBDate <> System.DateTime.FromOADate(0) Then
+                            If GLBDate = System.DateTime.FromOADate(-1) Then
+                                objJr.rs.Fields("BehDato").Value = System.DBNull.Value
+                            ElseIf IsDate(GLBDate) Then
+                                objJr.rs.Fields("BehDato").Value = GLBDate
+                            End If
+
+                            objJr.rs.Update()
+
+                            Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
+                             CInt(objJr.rs.Fields("ID").Value), 0, _
+                             clsAudit.AuditType.Update, clsAudit.AuditEvent.UpdateDentalRecord, clsAudit.AuditSeverity.High, "Update Record Date/Time " & GLBPID, False)
+
+                        End If
+
+                    Else
+
+                        Select Case BNum(objJr.rs.Fields("InsuranceSystem").Value)
+
+                            ' For these insurance systems, frmNoEndreRefusjon opens instead of the
+                            ' date dialog.
+                            Case 201501, 201601, 201701, 201801, 201901, _
+                                    202001, 202101, 202201, 202301, 202401, _
+                                    202501, 202601
+
+                                If Not IsDBNull(objJr.rs.Fields("BehDato").Value) Then
+                                    GLBDate = CDate(objJr.rs.Fields("BehDato").Value)
+                                Else
+                                    GLBDate = CDate(objJr.rs.Fields("Dato").Value)
+                                End If
+
+                                Dim frm As New frmNoEndreRefusjon
+                                If IsDate(objJr.rs.Fields("BehDato").Value) Then
+                                    frm.DatoTid = objJr.rs.Fields("BehDato").Value
+                                Else
+                                    frm.DatoTid = objJr.rs.Fields("Dato").Value
+                                End If
+                                frm.InsuranceSystem = BNum(objJr.rs.Fields("InsuranceSystem").Value)
+                                frm.ShowDialog()
+                                frm = Nothing
+
+                            Case Else
+
+                                If Not IsDBNull(objJr.rs.Fields("BehDato").Value) Then
+                                    GLBDate = CDate(objJr.rs.Fields("BehDato").Value)
+                                Else
+                                    GLBDate = CDate(objJr.rs.Fields("Dato").Value)
+                                End If
+
+                                Dim Form_frmJrBehTid_1 As New frmJrBehTid
+
+                                Form_frmJrBehTid_1.jrDato = objJr.rs.Fields("Dato").Value
+                                Form_frmJrBehTid_1.cmdIdag.Visible = False
+                                Form_frmJrBehTid_1.cmdDelete.Visible = True
+
+                                Form_frmJrBehTid_1.ShowDialog()
+
+                        End Select
+
+                    End If
+
+                    If GLBDate <> System.DateTime.FromOADate(0) Then
+                        If GLBDate = System.DateTime.FromOADate(-1) Then
+                            objJr.rs.Fields("BehDato").Value = System.DBNull.Value
+                        ElseIf IsDate(GLBDate) Then
+                            objJr.rs.Fields("BehDato").Value = GLBDate
+                        End If
+
+                        objJr.rs.Update()
+
+                        Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
+                            CInt(objJr.rs.Fields("ID").Value), 0, _
+                            clsAudit.AuditType.Update, clsAudit.AuditEvent.UpdateDentalRecord, clsAudit.AuditSeverity.High, "Update Record Date/Time " & GLBPID, False)
+
+                    End If
+                    ' GLBDate is put back to the "no change" value so the next dialog does not
+                    ' start from, or write back, a stale date.
+                    GLBDate = System.DateTime.FromOADate(0)
+
+            End Select
+
+            ' The grid reloads after every handled choice, except the paths that leave early with
+            ' Exit Sub.
+            VelgFraBase(True, False)
+        End If
+
+    End Sub
 
     ' From Journal.frm.3.vb; waits for: 'mnuShowXML_Click' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub mnuShowXML_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowXML.Popup
 		mnuShowXML_Click(eventSender, eventArgs)
 	End Sub
 
-    ' From Journal.frm.3.vb; waits for: 'MotEpikrise_Click' is not declared. It may be inaccessible due to its protection level.
-	Friend Sub MotEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotEpikrise.Popup
-		MotEpikrise_Click(eventSender, eventArgs)
-	End Sub
-
-    ' From Journal.frm.3.vb; waits for: 'OpenReceivedReferal' is not declared. It may be inaccessible due to its protection level.
-	Friend Sub MotHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotHenvisning.Click
-        OpenReceivedReferal()
+    ' From JournalProcedures.vb; waits for: 'mSurgeryEpicrisis_Click' is not declared. It may be inaccessible due to its protection level.
+    ''' <summary>
+    ''' Only F2 is handled; other keys are ignored.
+    ''' </summary>
+    Private Sub Journal_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+        Try
+            Select Case e.KeyCode
+                Case Keys.F2
+                    mSurgeryEpicrisis_Click(sender, e)
+            End Select
+        Catch ex As Exception
+        End Try
     End Sub
 
+    ' From Journal.15.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Private Sub cmdDiag_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdDiag7.MouseDown, cmdDiag6.MouseDown, cmdDiag5.MouseDown, cmdDiag4.MouseDown, cmdDiag3.MouseDown, cmdDiag2.MouseDown, cmdDiag16.MouseDown, cmdDiag15.MouseDown, cmdDiag14.MouseDown, cmdDiag13.MouseDown, cmdDiag12.MouseDown, cmdDiag11.MouseDown, cmdDiag10.MouseDown, cmdDiag9.MouseDown, cmdDiag8.MouseDown, cmdDiag1.MouseDown
+        Dim TempForm As Form
+        Try
+            ' This is reset to 0 before every diagnosis click. UtfM_Click is the only place shown
+            ' that sets it to 1.
+            GLBLong = 0
+            Dim TailtUpdate As Boolean = True
+            ' The buttons are told apart by their Name string, so renaming a button in the
+            ' designer makes its click match no case: no journal line is added, but the refresh
+            ' below still runs.
+            Select Case eventSender.Name
+                Case "cmdDiag1"
+                    InitNyJrLn(12600, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag2"
+                    InitNyJrLn(12200, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag3"
+                    InitNyJrLn(12300, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag4"
+                    InitNyJrLn(12500, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag5"
+                    InitNyJrLn(10400, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag6"
+                    InitNyJrLn(25500, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag7"
+                    InitNyJrLn(12400, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag8"
+                    ' When the record setting is on, trauma goes through Start_Traume with 12101
+                    ' instead of a plain 12100 line. _recordSettings must be set before this
+                    ' button is clicked, or the failure ends up in HandleError.
+                    If Not _recordSettings.Item(OPUS.Main.RecordSettings.TraumeUsesLHPR).ValueToBool() Then
+                        InitNyJrLn(12100, 0, False, 0, Nothing, 0, 1, Nothing)
+                    Else
+                        Start_Traume(12101)
+                    End If
+                Case "cmdDiag9"
+                    ' A right click on a tooth that is not yet chosen only selects that tooth and
+                    ' adds no line. `And` evaluates both sides, so ToothChoosen runs on every
+                    ' click of this button.
+                    If eventArgs.Button = System.Windows.Forms.MouseButtons.Right And Not JOURNAL1.ToothChoosen(10100) Then
+                        JOURNAL1.SetNewTooth(10100)
+                    Else
+                        InitNyJrLn(10100, 0, False, 0, Nothing, 0, 1, Nothing)
+                    End If
+                    ' Both 10100 and 10200 change the tooth layout, so the boxes are resized after
+                    ' either one.
+                    ResizeTeethBoxes()
+                Case "cmdDiag10"
+                    InitNyJrLn(10200, 0, False, 0, Nothing, 0, 1, Nothing)
+                    ResizeTeethBoxes()
+                Case "cmdDiag11"
+                    ' In graded caries mode, the caries line is not added here. The menu opens at
+                    ' the button's top-right corner, and its items add the line.
+                    If gradertKariesModus Then
+                        ' Nothing shown makes _mKaries_5 visible again, so after it is hidden for
+                        ' OpusLang 1 it stays hidden on later openings.
+                        If UpgradeSupport.OpusLang = 1 Then
+                            _mKaries_5.Visible = False
+                        End If
+                        KariesM.Show(cmdDiag11, New System.Drawing.Point(cmdDiag11.Width, 0))
+                        System.Windows.Forms.Application.DoEvents()
+                        ' Returning here skips the refresh loop. A refresh would happen before any
+                        ' caries grade had been chosen.
+                        Exit Sub
+                    Else
+                        InitNyJrLn(10000, 0, False, 0, Nothing, 0, 1, Nothing)
+                    End If
+                Case "cmdDiag12"
+                    InitNyJrLn(11000, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag13"
+                    InitNyJrLn(10500, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag14"
+                    InitNyJrLn(10600, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag15"
+                    InitNyJrLn(10300, 0, False, 0, Nothing, 0, 1, Nothing)
+                Case "cmdDiag16"
+                    InitNyJrLn(12000, 0, False, 0, Nothing, 0, 1, Nothing)
+            End Select
+            ' The body acts on this form, not on TempForm, so it runs once for every open form
+            ' named Journal. Forms that need Invoke are skipped.
+            For Each TempForm In System.Windows.Forms.Application.OpenForms
+                With TempForm
+                    If Not TempForm.InvokeRequired Then
+                        If TempForm.Name = "Journal" Then
+                            VisTenner()
+                            VelgFraBase(True, False)
+                            ' TailtUpdate is always True at this point, so open dental forms are
+                            ' refreshed after every diagnosis click that reaches the loop.
+                            If TailtUpdate Then OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
+                        End If
+                    End If
+                End With
+            Next
+        Catch myError As Exception
+            ' Errors are reported but not rethrown, so a failed line still leaves the mouse event
+            ' handled.
+            HandleError(myError)
+        End Try
+    End Sub
 
     ' From Journal.15.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
     ''' <summary>
@@ -8011,26 +4188,192 @@ Partial Public Class Journal
         InitNyJrLn(24400, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
-    ' From Journal.19.vb; waits for: 'OpenDeviation' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuDeviation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        OpenDeviation(IkkeNullTall(objJr.rs.Fields("ID").Value))
-    End Sub
+    ' From Journal.5.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+	Private Sub cmdKjOrt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdKjOrt5.MouseUp, cmdKjOrt4.MouseUp, cmdKjOrt3.MouseUp, cmdKjOrt2.MouseUp, cmdKjOrt1.MouseUp, cmdKjOrt0.MouseUp, cmdKjOrt20.MouseUp, cmdKjOrt6.MouseUp, cmdKjOrt14.MouseUp, cmdKjOrt19.MouseUp, cmdKjOrt17.MouseUp, cmdKjOrt18.MouseUp, cmdKjOrt16.MouseUp, cmdKjOrt15.MouseUp, cmdKjOrt13.MouseUp, cmdKjOrt12.MouseUp, cmdKjOrt11.MouseUp, cmdKjOrt21.MouseUp, cmdKjOrt10.MouseUp, cmdKjOrt9.MouseUp, cmdKjOrt8.MouseUp, cmdKjOrt7.MouseUp
+		
+		Dim eventArgs2 As MouseEventArgs
+		Dim str As Object
+		Dim index As Short
+		Dim neste As Short
+		Dim ctl As Object
+		
+		If TypeOf eventArgs Is MouseEventArgs Then
+            eventArgs2 = DirectCast(eventArgs, MouseEventArgs)
+			
+			If eventArgs2.Button = System.Windows.Forms.MouseButtons.Left Then
+				str = eventSender.Name
+				' The variable names index and neste swap between cases, but every StartKjeveOrt
+				' call passes the 292x0 code first and the small number second, e.g. cmdKjOrt1
+				' gives (29220, 2).
+				Select Case str
+					Case "cmdKjOrt0" 'Kjeveortopedi
+                        index = 29210 
+                        neste = 0
 
-    ' From Journal.19.vb; waits for: 'NewDeviation' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuNewDeviation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        NewDeviation()
-    End Sub
+                        StartKjeveOrt(index, neste)
+					Case "cmdKjOrt1"
+                        neste = 29220
+                        index = 2
+                        StartKjeveOrt(neste, index)
+					Case "cmdKjOrt2"
+                        index = 29230
+                        neste = 3
+                        StartKjeveOrt(index, neste)
+					Case "cmdKjOrt3"
+                        neste = 29240
+                        index = 4
+                        StartKjeveOrt(neste, index)
+					Case "cmdKjOrt4"
+                        index = 29250
+                        neste = 5
+                        StartKjeveOrt(index, neste)
+					Case "cmdKjOrt5"
+                        neste = 29260
+                        index = 6
+                        StartKjeveOrt(neste, index)
+					Case "cmdKjOrt6"
+                        index = 29270
+                        neste = 7
+                        StartKjeveOrt(index, neste)
+					Case "cmdKjOrt7"
+                        InitNyJrLn(29300, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt8"
+                        InitNyJrLn(29310, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt9"
+                        InitNyJrLn(29320, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt10"
+                        InitNyJrLn(29330, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt11"
+						' Exit Sub also skips the dental form refresh below. A right click on this
+						' button still applies macro 29340.
+						UserMessage.ShowInformation(Me, LoadResString(4007))
+						Exit Sub
+					Case "cmdKjOrt12"
+                        InitNyJrLn(29350, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt13"
+                        ' With Utg1 = 1 only the referral dentist item can appear in the status
+                        ' menu.
+                        If objNet.Utg1 = 1 Then
+                            Me.mIkkeInnkGrKap.Visible = False
+                            Me.mIkkeInnkIflPlan.Visible = False
+                            Me.mFerdig.Visible = False
+                            Me.mIkkeMøtt.Visible = False
+                            Me.mNeiTakk.Visible = False
+                        Else
+                            Me.mIkkeInnkGrKap.Visible = True
+                            Me.mIkkeInnkIflPlan.Visible = True
+                            Me.mFerdig.Visible = True
+                            Me.mIkkeMøtt.Visible = True
+                            Me.mNeiTakk.Visible = True
+                        End If
+						' GLBLong is reset before the menu opens.
+						GLBLong = 0
+                        Dim eksists As Boolean = False
 
-    ' From Journal.5.vb; waits for: 'cmdStart_MouseUp' is not declared. It may be inaccessible due to its protection level.
-    Private Sub ShowPrinterButtonPopUpMenu()
-        ' This fakes a right mouse-up with one click at x = 0, y = 1. The name _cmdStart_2 falls
-        ' to Case Else, so the button is not disabled.
-        cmdStart_MouseUp(_cmdStart_2, New MouseEventArgs(Windows.Forms.MouseButtons.Right, 1, 0, 1, 0))
-    End Sub
+                        ' An empty journal skips the scan, so the referral dentist item stays
+                        ' hidden.
+                        If objJr.rs.RecordCount > 0 Then
+                            objJr.rs.MoveFirst()
+                            ' The scan stops after the first line with code 22150. The recordset
+                            ' cursor is left just past that line, or at EOF when there is no
+                            ' match.
+                            While objJr.rs.EOF = False And eksists = False
+                                If objJr.rs.Fields("Kode").Value() = 22150 Then 'Avview følgebrev.
+                                    eksists = True
+                                End If
+                                objJr.rs.MoveNext()
+                            End While
+                        End If
 
-    ' From Journal.frm.3.vb; waits for: 'MotHenvisning_Click' is not declared. It may be inaccessible due to its protection level.
-	Friend Sub MotHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotHenvisning.Popup
-		MotHenvisning_Click(eventSender, eventArgs)
+                        If eksists Then
+                            Me.mChangeRefDentist.Visible = True
+                        Else
+                            Me.mChangeRefDentist.Visible = False
+                        End If
+
+						' The menu opens against the right edge of the button, at x = button width
+						' and y = 0.
+						Me.mStatus.Show(CType(Me.cmdKjOrt13, System.Windows.Forms.Control), New System.Drawing.Point(Me.cmdKjOrt13.Width, 0))
+						System.Windows.Forms.Application.DoEvents()
+										
+					Case "cmdKjOrt14"
+                        InitNyJrLn(29391, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt15"
+                        InitNyJrLn(29393, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt16"
+                        InitNyJrLn(29394, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt17"
+                        InitNyJrLn(29395, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt18"
+                        InitNyJrLn(29396, 0, False, 0, Nothing, 0, 1, Nothing)
+					Case "cmdKjOrt19"
+                        InitNyJrLn(29397, 0, False, 0, Nothing, 0, 1, Nothing)
+					' Same code as cmdKjOrt1 (29220), but with 1 as the second argument instead of
+					' 2.
+					Case "cmdKjOrt20"
+                        neste = 29220
+                        index = 1
+
+                        StartKjeveOrt(neste, index)
+					Case "cmdKjOrt21"
+                        InitNyJrLn(29387, 0, False, 0, Nothing, 0, 1, Nothing)
+				End Select
+				
+				' Only left clicks reach this refresh, and only when newGraphics is off.
+				If Not newGraphics Then
+					OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
+				End If
+			ElseIf eventArgs2.Button = System.Windows.Forms.MouseButtons.Right Then
+                Dim Vis As DisplayMode
+								
+                ' The macro list covers all steps when chkVis1_4 is checked, otherwise only active
+                ' ones.
+                If Me.chkVis1_4.CheckState = System.Windows.Forms.CheckState.Checked Then
+                    Vis = DisplayMode.All
+                Else
+                    Vis = DisplayMode.OnlyActive
+                End If
+				
+				Dim CodeCPR As Integer
+				ctl = eventSender.Name
+				Select Case ctl
+					Case "cmdKjOrt7"
+						CodeCPR = 29300
+					Case "cmdKjOrt8"
+						CodeCPR = 29310
+					Case "cmdKjOrt9"
+						CodeCPR = 29320
+					Case "cmdKjOrt10"
+						CodeCPR = 29330
+					Case "cmdKjOrt11"
+						CodeCPR = 29340
+					Case "cmdKjOrt12"
+						CodeCPR = 29350
+					' Left click on this button opens the status menu, while a right click applies
+					' the macro for 29360.
+					Case "cmdKjOrt13"
+						CodeCPR = 29360
+					Case "cmdKjOrt15"
+						CodeCPR = 29393
+					Case "cmdKjOrt16"
+						CodeCPR = 29394
+					Case "cmdKjOrt17"
+						CodeCPR = 29395
+					Case "cmdKjOrt18"
+						CodeCPR = 29396
+					Case "cmdKjOrt19"
+						CodeCPR = 29397
+					Case "cmdKjOrt21"
+						CodeCPR = 29387
+					' cmdKjOrt0 to 6, 14 and 20 have no macro, so a right click on them does
+					' nothing.
+					Case Else
+						Exit Sub
+				End Select
+                ' The array is {code, 0, display mode, 0}.
+                TreatmentMakroSelected(Me, New Integer() {CodeCPR, 0, Vis, 0})
+			End If
+		End If
 	End Sub
 
     ' From Journal.frm.3.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
@@ -8179,17 +4522,22 @@ Partial Public Class Journal
         TProteseM_Click(eventSender, eventArgs)
     End Sub
 
-    ' From Journal.5.vb; waits for: 'ShowPrinterButtonPopUpMenu' is not declared. It may be inaccessible due to its protection level.
-    Public Sub OpenCommunicationTemplates()
-        ' Both public entry points open the same menu, the one shown for a right click on
-        ' _cmdStart_2.
-        ShowPrinterButtonPopUpMenu()
+    ' From Journal.18.vb; waits for: 'InsertRecOrthoTreatContInRet' is not declared. It may be inaccessible due to its protection level.
+    Private Sub mnuRecOrthoTreatContInRet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        InsertRecOrthoTreatContInRet()
+
     End Sub
 
-    ' From Journal.5.vb; waits for: 'ShowPrinterButtonPopUpMenu' is not declared. It may be inaccessible due to its protection level.
-    Public Sub OpenExternalRemitanceResponse()
-        ShowPrinterButtonPopUpMenu()
+    ' From Journal.frm.3.vb; waits for: 'OpenReceivedReferal' is not declared. It may be inaccessible due to its protection level.
+	Friend Sub MotHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotHenvisning.Click
+        OpenReceivedReferal()
     End Sub
+
+    ' From Journal.frm.3.vb; waits for: 'MotEpikrise_Click' is not declared. It may be inaccessible due to its protection level.
+	Friend Sub MotEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotEpikrise.Popup
+		MotEpikrise_Click(eventSender, eventArgs)
+	End Sub
 
     ' From Journal.frm.3.vb; waits for: 'mTeknikerseddel_Click' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub mTeknikerseddel_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTeknikerseddel.Popup
@@ -8241,9 +4589,52 @@ Partial Public Class Journal
 		TEndodoM_Click(eventSender, eventArgs)
 	End Sub
 
+    ' From Journal.frm.3.vb; waits for: 'MotHenvisning_Click' is not declared. It may be inaccessible due to its protection level.
+	Friend Sub MotHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotHenvisning.Popup
+		MotHenvisning_Click(eventSender, eventArgs)
+	End Sub
+
     ' From Journal.frm.3.vb; waits for: 'mTraume_Click' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub mTraume_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTraume.Popup
 		mTraume_Click(eventSender, eventArgs)
 	End Sub
 
+    ' From Journal.5.vb; waits for: 'cmdStart_Action' is not declared. It may be inaccessible due to its protection level.
+    Private Sub cmdStart_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdStart.MouseUp
+        If TypeOf sender Is OpusButton Then
+            Dim button As OpusButton = CType(sender, OpusButton)
+            Select Case button.Name
+                Case "_cmdStart_10"
+                    ' _cmdStart_10 stays disabled while its action runs, so it cannot be started
+                    ' again until the action returns.
+                    _cmdStart_10.Enabled = False
+                    cmdStart_Action(sender, e)
+                    _cmdStart_10.Enabled = True
+                Case Else
+                    cmdStart_Action(sender, e)
+            End Select
+        Else
+            ' Senders that are not OpusButton go straight to the action.
+            cmdStart_Action(sender, e)
+        End If
+    End Sub
+
+    ' From Journal.5.vb; waits for: 'cmdStart_MouseUp' is not declared. It may be inaccessible due to its protection level.
+    Private Sub ShowPrinterButtonPopUpMenu()
+        ' This fakes a right mouse-up with one click at x = 0, y = 1. The name _cmdStart_2 falls
+        ' to Case Else, so the button is not disabled.
+        cmdStart_MouseUp(_cmdStart_2, New MouseEventArgs(Windows.Forms.MouseButtons.Right, 1, 0, 1, 0))
+    End Sub
+
+    ' From Journal.5.vb; waits for: 'ShowPrinterButtonPopUpMenu' is not declared. It may be inaccessible due to its protection level.
+    Public Sub OpenCommunicationTemplates()
+        ' Both public entry points open the same menu, the one shown for a right click on
+        ' _cmdStart_2.
+        ShowPrinterButtonPopUpMenu()
+    End Sub
+
+    ' From Journal.5.vb; waits for: 'ShowPrinterButtonPopUpMenu' is not declared. It may be inaccessible due to its protection level.
+    Public Sub OpenExternalRemitanceResponse()
+        ShowPrinterButtonPopUpMenu()
+    End Sub
 End Class

@@ -5,30 +5,35 @@ Option Explicit On
 ' error: 'ShowFordelningText' is not declared; see its comment there).
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
+    ''' <summary>
+    ''' The done button (cmdStart 11): the chosen planned rows of the grid are set done (SetDone: the planned row is
+    ''' hidden and a done copy made), stopping where the Danish price check refuses; then the grid is fetched again.
+    ''' </summary>
+    Private Sub MerkUtført()
+        Dim intSFU, intDanmark, intRev As Short
+        For Each row As DataGridViewRow In DV.SelectedRows
+            Dim id As Integer = CInt(DataKonv.IkkeNullTall(row.Cells(SSCol.ID).Value))
+            If id > 0 AndAlso UCase(DataKonv.IkkeNull(row.Cells(SSCol.Status).Value)) = "P" Then
+                If SetDone(id, intSFU, intDanmark, intRev) = -1 Then Exit For
+            End If
+        Next
+        VelgFraBase(True, False)
+    End Sub
 
     ''' <summary>
-    ''' VelgFraBase's pass over objJr from its current record to the end: each record becomes a grid row through
-    ''' ProcessJournalRow (which adds only the rows to show), and the flags that colour the filter buttons after the
-    ''' load are raised: hidden rows (Skjult) for the deleted button, planned rows (P, STP) for the planned button and
-    ''' the psychologist's diagnosis, planned and completed rows (PSD, PSP, PSU) for their three buttons.
+    ''' The delete button (cmdStart 3): the row the grid points at is deleted (SlettLinje), and the grid fetched again.
     ''' </summary>
-    Private Sub IterateJournalRows(ByVal rows As List(Of DataGridViewRow), ByVal visTenner As Boolean, ByVal employeeBlId As Long, ByVal employeeId As Long, _
-                                   ByRef kjInnUpdated As Boolean, ByRef visSlettede As Boolean, ByRef isPsychologistDiagnosePresent As Boolean, _
-                                   ByRef isPsychologistTreatmentPlanned As Boolean, ByRef isPsychologistTreatmentCompleted As Boolean)
-        Do While Not objJr.rs.EOF
-            If DataKonv.IkkeNullBool(objJr.rs.Fields("Skjult").Value) Then visSlettede = True
-            Select Case UCase(DataKonv.IkkeNull(objJr.rs.Fields("Status").Value))
-                Case "P", "STP"
-                    kjInnUpdated = True
-                Case "PSD"
-                    isPsychologistDiagnosePresent = True
-                Case "PSP"
-                    isPsychologistTreatmentPlanned = True
-                Case "PSU"
-                    isPsychologistTreatmentCompleted = True
-            End Select
-            ProcessJournalRow(rows)
-            objJr.rs.MoveNext()
-        Loop
+    Private Sub Slett()
+        If DV.CurrentRow Is Nothing Then
+            UserMessage.ShowWarning(Me, LoadResString(4008))
+            Exit Sub
+        End If
+        Dim id As Integer = CInt(DataKonv.IkkeNullTall(DV.CurrentRow.Cells(SSCol.ID).Value))
+        If id <= 0 Then Exit Sub
+        SeekToJournalRow(id, objJr.rs)
+        If objJr.rs.EOF Then Exit Sub
+        SlettLinje()
+        VelgFraBase(True, False)
     End Sub
+
 End Class

@@ -360,5 +360,55 @@ Partial Public Class Journal
         ' the conversion to the Integer parameter.
         OpenPerioEpicrisis(objJr.rs.Fields("RefTBID").Value)
     End Sub
+
+    ''' <summary>
+    ''' Signs every unsigned entry of the current patient that the logged-in worker owns, after a
+    ''' write-access check and a yes/no confirmation. Entries owned by other workers, or whose
+    ''' status is outside U, D, F and T, are left unsigned.
+    ''' </summary>
+    Private Sub SignAllLines(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim sWhere As String
+        Dim myRows As Integer
+        ' Holds a row count. A count above 32767 makes CShort throw, which goes to HandleError and
+        ' signs nothing.
+        Dim lAntJRLN As Short
+        Try
+
+            'Check if write access
+            If Not (UpgradeSupport.CheckPassword(UpgradeSupport.OPUS_PW_Type.cPW_Worker, -1, "-1", -1, "-1") = True) Then
+                Exit Sub
+            End If
+
+
+            ' This filter must stay identical to the WHERE clause of the UPDATE below. Otherwise
+            ' the number shown in the question would not match the rows that actually get signed.
+            lAntJRLN = CShort(modODBC.sqlGetNumber("SELECT Count(*) FROM Journal WHERE Journal.SignDato IS Null AND " & "(Journal.Status IN ('U','D','F','T'))  AND Journal.BID = " & UpgradeSupport.pubWID & " AND PID = " & UpgradeSupport.objPas.ActorID, True, Nothing))
+            ' With zero unsigned entries, no question is shown and nothing is written.
+            If lAntJRLN > 0 Then
+
+                'Check if user want to sign all journalnotes
+                If UI.General.UserMessage.ShowQuestion(String.Format(LoadResString("Journal_SignAllLines"), lAntJRLN, UpgradeSupport.objWkr.WkrFullName)) = DialogResult.Yes Then
+                    ' Stamps the signing date with the current time and records the current worker
+                    ' as signer. The filter repeats the count query: same statuses, same worker,
+                    ' same patient.
+                    sWhere = "UPDATE Journal SET Journal.SignDato = " & DataKonv.sqlDato(Now, False, "") _
+                    & " , Journal.SBID = " & UpgradeSupport.pubWID _
+                    & " WHERE Journal.SignDato IS Null AND " & "(Journal.Status IN ('U','D','F','T')) AND " & "Journal.BID = " & UpgradeSupport.pubWID & " AND PID = " & UpgradeSupport.objPas.ActorID
+                    myRows = 0
+                    ' The outcome of the update is kept on JOURNAL1.GLBJrOppdatert.
+                    JOURNAL1.GLBJrOppdatert = modODBC.sqlExecute(sWhere, myRows, True)
+                    ' Runs only after the user answered yes and the update has been executed.
+                    Call VelgFraBase(True, False)
+                End If
+            End If
+
+
+        Catch ex As Exception
+            ' An exception from the count, the update or the reload ends up here and is not
+            ' rethrown.
+            HandleError(ex)
+        End Try
+
+    End Sub
 End Class
 #End If

@@ -205,4 +205,163 @@ Partial Public Class Journal
             VisErr(Me, ex, "Journal.mnuGetSv3FormFi_Click")
         End Try
     End Sub
+
+    Private Sub ValidateIsCompensation()
+
+        Dim opg As OpusGlobal = OpusGlobal.Instance()
+        Dim Adjuster As New BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra.SjukraCompensationAdjuster(opg.LoginInfo.ConnectionString)
+
+        Dim rows = Adjuster.GetUnInvoicedLines(opg.ActiveCustomer.ActorID, opg.ActiveBusiness.BLID)
+
+        If Not rows.Any Then
+            OPUS.UI.General.UserMessage.ShowInformation(Me, "No lines to validate")
+            Exit Sub
+        End If
+        Dim sjukraService = New BusinessLogic.Migrated.OPUS.DataAccess.Dental.Sjukra.SjukraService(OpusGlobal.Instance().ActiveBusiness.ActorID, 600)
+
+        If Not sjukraService.CheckSjukraConnection() Then
+            OPUS.UI.General.UserMessage.ShowInformation(Me, "Can not connect to Sjukra. Check that you have a working internet connection, and that there are no service outages at sjukra")
+            Exit Sub
+        End If
+
+        Dim invalidRows As New List(Of BusinessLogic.Entities.Sjukra.SjukraValidationResult), validRows As New List(Of BusinessLogic.Entities.Sjukra.SjukraValidationResult)
+
+        For Each row In rows
+            ' Only lines treated within the last 14 days are checked. A line treated on the 1st is
+            ' still checked on the 15th but skipped from the 16th, with no message.
+            If row.TreatmentDate.AddDays(14).Date >= Date.Now.Date Then
+                Dim v = sjukraService.ValidateTreatementCompensation(row)
+                ' These results are adjusted without asking the user. Only the rows caught by
+                ' NeedsAdjustment below need a confirmation.
+                If modIslandsk.NeedsNoSjukraAdjustment(v, row) Then
+                    invalidRows.Add(v)
+                    v.PatientClass = OPUS.BusinessLogic.Migrated.OPUS.General.PatientClassIs.NoSjukra.ToString()
+                ElseIf modIslandsk.NeedsAdjustment(v, row) Then
+                    ' The user is asked once per row. Answering No leaves that row's compensation
+                    ' as it is.
+                    If UserMessage.ShowQuestion(Me, "The row is not valid according to Sjukra. Do you want to adjust the compensation amount to match the amount specified by Sjukra?") =
+                        System.Windows.Forms.DialogResult.Yes Then
+                        validRows.Add(v)
+                    End If
+                End If
+            End If
+
+        Next
+
+        ' This adjustment is outside the Try, so a failure here goes to the caller and the
+        ' confirmed rows below are not adjusted.
+        If invalidRows.Count > 0 Then
+
+            Adjuster.AdjustClaimAmount(invalidRows)
+            OPUS.UI.General.UserMessage.ShowInformation(Me, String.Format(ProjectResources.FAKTKVIT_SjukraEalmRowsAutoChanged, invalidRows.Count))
+
+        End If
+
+        If validRows.Count > 0 Then
+            Try
+
+                Adjuster.AdjustClaimAmount(validRows)
+                OPUS.UI.General.UserMessage.ShowInformation(Me, "The compensation of the treatments were updated.")
+
+            Catch ex As Exception
+
+                Dim errorMessage = String.Format("The compensation was not updated. The following error occured: {0}", ex)
+
+                UserMessage.ShowError(Me, errorMessage)
+
+            End Try
+        End If
+    End Sub
+
+    Private Sub mnuChangeTechnicianAmount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+
+            GLBLong = 0
+
+            Dim dblBaseTechnicanAmount = CSng(IkkeNullTall(objJr.rs.Fields("Hon").Value))
+
+            Dim dblNewTechnicanAmount = CSng(IkkeNullTall(objJr.rs.Fields("TechnicanAmount").Value))
+
+            Dim hasAlreadyMadeCorrection = CheckIfRowHasCorrectedDentalTechnicianAmount(CInt(objJr.rs.Fields("ID").Value))
+
+            Dim fChangeTechnicianAmount As New frmChangeTechnicianAmount(dblNewTechnicanAmount, dblBaseTechnicanAmount, hasAlreadyMadeCorrection)
+
+            ' Cancelling the dialog leaves everything unchanged. The original row is marked only
+            ' after OK.
+            If fChangeTechnicianAmount.ShowDialog() <> DialogResult.OK Then
+                Return
+            End If
+
+            dblNewTechnicanAmount = fChangeTechnicianAmount.TechnicianAmout
+
+            ' The original row is marked before the new rows are posted. If posting fails later,
+            ' it stays marked.
+            MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(objJr.rs.Fields("ID").Value), CStr(objJr.rs.Fields("Tekst").Value), CType(objJr.rs.Fields("Kode").Value, Short))
+
+            ' Remove all tech amount
+            Dim rs As New ADODB.Recordset
+            ' WHERE 0 = 1 returns no rows but gives the column layout. The keyset cursor with
+            ' optimistic locking allows AddNew.
+            rs.Open("SELECT * FROM Journal WHERE 0 = 1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+            rs.AddNew()
+
+            InitNewCorrectedDentalTechnicianRow(rs)
+
+            ' The reversing row negates the original amounts; Hon 500 becomes -500. A null value
+            ' leaves the field unset.
+            If Not IsDBNull(objJr.rs.Fields("Hon").Value) Then
+                ' Remove Amount
+                rs.Fields("Hon").Value = -CType(objJr.rs.Fields("Hon").Value, Single)
+            End If
+
+            If Not IsDBNull(objJr.rs.Fields("TechnicanAmount").Value) Then
+                ' Remove Amount
+                rs.Fields("TechnicanAmount").Value = -CType(objJr.rs.Fields("TechnicanAmount").Value, Single)
+            End If
+
+            rs.Fields("Tekst").Value = (ProjectResources.frmJournal_Adjusted & " " & Now.ToShortDateString & ": ") + objJr.rs.Fields("Tekst").Value
+
+            If OpusLang = OpusLanguage.English Then
+                rs.Fields("Fordeling").Value = "P"
+            End If
+
+            rs.Update()
+
+            ' The new ID is read after Update, from the same recordset.
+            MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(rs.Fields("ID").Value), CStr(rs.Fields("Tekst").Value), CType(rs.Fields("Kode").Value, Short))
+
+            rs.Close()
+
+            ' Add the adjustment row
+            rs = New ADODB.Recordset
+            rs.Open("SELECT * FROM Journal WHERE 0 = 1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+
+            rs.AddNew()
+
+            InitNewCorrectedDentalTechnicianRow(rs)
+
+            ' Only TechnicanAmount is set on this row here. For example, original 200, reversing
+            ' -200 and adjustment 250 give a net of 250.
+            rs.Fields("TechnicanAmount").Value = dblNewTechnicanAmount
+
+            rs.Fields("Tekst").Value = (ProjectResources.frmJournal_Adjustment & " " & Now.ToShortDateString & ": ") + objJr.rs.Fields("Tekst").Value
+
+            If OpusLang = OpusLanguage.English Then
+                rs.Fields("Fordeling").Value = "P"
+            End If
+
+            rs.Update()
+
+            MarkRowAsHavingCorrectedDentalTechnicianAmount(CInt(rs.Fields("ID").Value), CStr(rs.Fields("Tekst").Value), CType(rs.Fields("Kode").Value, Short))
+
+            rs.Close()
+
+            ' The forms are refreshed so the two new rows show.
+            OpusGlobal.Instance.DoRefreshDentalForms(Me, True, False)
+
+        Catch ex As Exception
+            ErrMod.VisErr(Me, ex, "Journal.mnuChangeTechnicianAmount_Click")
+        End Try
+    End Sub
 End Class

@@ -65,6 +65,12 @@ Friend Enum OpusLanguage As Short
     USA = 5
     ' Journal's SV3 menus (Journal.frm.4.vb) compare OpusLang with Finnish: Finland's index under that name.
     Finnish = Finland
+    ' JOURNAL1.ReverseInvoice and Journal's technician amount (s8) compare OpusLang with these: OpusLang's Denmark 0,
+    ' Norway 1 and Sweden 2, and every other country (5) for English.
+    Denmark = 0
+    Norway = 1
+    Sweden = 2
+    English = USA
 End Enum
 
 Friend Enum LanguageCodes As Short

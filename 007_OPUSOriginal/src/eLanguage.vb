@@ -6,4 +6,7 @@ Friend Enum eLanguage
     ' JOURNAL1.IsPrintoutRecord compares OpusLang with these: OpusLanguage's Norway and Sweden under the names it uses.
     Norwegian = 0
     Swedish = 1
+    ' JOURNAL1's invoice deletion (s8) compares OpusLang with these: OpusLang's Denmark (0) and every other country (5).
+    Danish = 0
+    English = 5
 End Enum

@@ -78,7 +78,13 @@ namespace OPUS.UI.Components
         /// <summary>
         /// Represents the major dental record display mode for completed psychological treatments.
         /// </summary>
-        PsychologistCompleted
+        PsychologistCompleted,
+        // 007's Journal (s8): its macros apply in the planning and the maintenance (performed) modes, the modes of
+        // the grid under other names; its orthodontic macro list shows all steps or only the active ones (new).
+        Planning = Planned,
+        Maintenance = Completed,
+        All = 12,
+        OnlyActive = 13
     }
 
     /// <summary>

@@ -3887,6 +3887,12 @@ namespace OPUS.Global
         /// </summary>
         /// <param name="sender"></param>
         /// <param name="CreateTeeth"></param>
+        // 007's JOURNAL1.SetNewTooth (s8) raises the refresh with no sender: OpusGlobal itself is the sender.
+        public void DoRefreshDentalForms()
+        {
+            DoRefreshDentalForms(this);
+        }
+
         public void DoRefreshDentalForms(object sender, bool CreateTeeth = false, bool activeCustomerChanged = false)
         {
             OPUS.BusinessLogic.PerformanceLogger.Instance.LogPerformance("OpusGlobal_RefreshDentalForms",

@@ -97,6 +97,8 @@ namespace OPUS.Main
         EpikriseForslagEndret = 104, EpikriseNotatEndret = 105, LòkemedelsforMedicinListaDBLocalDelete = 106, AppointmentScheduled = 107,
         AppointmentCancelled = 108, AppointmentNoCall = 109, AgreementScheduled = 110, AgreementCancelled = 111,
         AgreementNoCall = 112, AddedMedisine = 113, ChangedMedisine = 114, AddedMedisineFromMPF = 115,
-        TreatmentTimeSyncDeactivated = 116, TreatmentTimeSyncActivated = 117
+        TreatmentTimeSyncDeactivated = 116, TreatmentTimeSyncActivated = 117,
+        // new (s8): 007 Journal's file deletions and the auto-reader status change name these.
+        DeleteFileHandling = 118, DeleteFileHandlingPermanently = 119, DeleteFileHandlingReason = 120, JournalToAutoReaderStatus = 121
     }
 }

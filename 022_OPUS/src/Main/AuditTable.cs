@@ -35,6 +35,8 @@ namespace OPUS.Main
         PatientRecall = 28,
         NotDefined = 29,
         // new: 007 Journal's print audits (AuditRegister*Printed) name no table, as None.
-        Nothing = None
+        Nothing = None,
+        // 007 Journal's auto-reader status change names no table: NotDefined under another name.
+        Undefined = NotDefined
     }
 }

@@ -11,6 +11,8 @@ namespace OPUS.Main
     public enum ContactType
     {
         Company = 0,
-        Private = 1
+        Private = 1,
+        // 007's Journal (s8) prints a temporary contact's journal otherwise; no value in the first commit: the next free one.
+        TempContact = 2
     }
 }

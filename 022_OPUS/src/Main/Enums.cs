@@ -198,7 +198,9 @@ namespace OPUS.Main
         // the top bit, which no other country or OpusBuild flag uses.
         NewZealand = int.MinValue,
         // 007's frmHenvList: the Spanish installations (Spanish above).
-        Spain = Spanish
+        Spain = Spanish,
+        // 007's Journal (s8) reads Norway by its Norwegian name.
+        Norge = Norway
     }
 
     [Serializable]
@@ -339,7 +341,13 @@ namespace OPUS.Main
         // 007's frmEndreBeh (OPUS_Und, the teaching install) and frmMottaHenvisning (Tannlege, whose dentist button takes
         // the doctor wording, as Dentist gives 032's frmSearch): the same types under other names.
         OPUS_Und = DentEdu,
-        Tannlege = Dentist
+        Tannlege = Dentist,
+        // 007's Journal (s8): the company's own report texts with language 0 (ReportText) are TannlegeOPUS's (as rptTilbud);
+        // the student button shows in the dental-education type (Student_Dental, DentEdu); the Swedish remittance items show
+        // in the latest version's type: no bit is left, and this version is the latest, so the plain type (None).
+        ReportText = TannlegeOPUS,
+        Student_Dental = DentEdu,
+        LatestOPUSVersion = None
     }
 
     [Serializable]
@@ -591,7 +599,13 @@ namespace OPUS.Main
         // single right, Yes (every bit of the short is taken).
         Page1 = Yes,
         // 007's frm_StatusSok (s7-O) shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
-        VIEW_DETAILPROTECTEDADDRESS = View_Protected
+        VIEW_DETAILPROTECTEDADDRESS = View_Protected,
+        // 007's Journal (s8): editing others' journal rows asks EditOthers (the All right, beyond one's own); Administrate is
+        // Admin (as Administrere); the Elderix row menus' edit and journal-change rights are the right to modify.
+        EditOthers = All,
+        Administrate = Admin,
+        ElderixDoEdit = Modify,
+        ElderixDoChangeJournal = Modify
     }
 
     [Serializable]

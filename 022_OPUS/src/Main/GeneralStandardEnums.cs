@@ -177,7 +177,9 @@ namespace OPUS.Main
         // with the numbers its siblings _V6/_V7 store for them
         PartOk = 3,
         PreAssessmentDenied = PartOfSubscription,
-        PreAssessmentOk = StatusLDeclinedDueToLateSubmission
+        PreAssessmentOk = StatusLDeclinedDueToLateSubmission,
+        // 007's JOURNAL1.RollBackTVR: a partly approved answer under another name.
+        SemiAccepted = PartiallyApproved
     }
 
     public enum FKRfrStatus

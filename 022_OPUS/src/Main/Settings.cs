@@ -25,7 +25,9 @@ namespace OPUS.Main
         /// This value is 200807 rather than the next number, so do not treat the values as a
         /// continuous range.
         /// </summary>
-        SeTVR200807 = 200807
+        SeTVR200807 = 200807,
+        // 007's Journal (s8) opens the Swedish claim with no system chosen: None.
+        NotSet = None
     }
 
     [Serializable]
@@ -520,7 +522,20 @@ namespace OPUS.Main
         ShowDocLineSepWin = 902,
         // new (s7-v): 007's frmKelaRpt keeps its 'print the report' check box in this record setting; the first commit
         // gives it no value: an unused number.
-        kelaPrintReport = 903
+        kelaPrintReport = 903,
+        // 007's Journal (s8) reads these under other names: the specialist mode, the simple molars (ExtendedTooth: on gives
+        // InitSurfaces(False), as ExtraSurfaces), graded caries and sibling moderation. TraumeUsesLHPR (the trauma form
+        // asks the HPR number) and the Icelandic orthodontic refund rates per class (ORTO11, ORTO101-103), which no file
+        // gives, are read here beside the Icelandic ISSjukraName/ISSjukraPass: unused numbers.
+        SpecialistMode = SpesialistModus,
+        ExtendedTooth = SimpleMolars,
+        UseCaseCariesJournal = GradertKariesModus,
+        Soskenmoderarsjon = SoskenModerasjon,
+        TraumeUsesLHPR = 904,
+        ISOrthoRefundRateORTO11 = 905,
+        ISOrthoRefundRateORTO101 = 906,
+        ISOrthoRefundRateORTO102 = 907,
+        ISOrthoRefundRateORTO103 = 908
     }
 
     /// <summary>

@@ -283,6 +283,47 @@ Partial Public Class Journal
     ' _macroCodes and diagnoseCheckedForMacro are declared in Journal.vb.
 
 #End Region
+
+    Private Sub Journal_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+
+            IsActiveCustomerLocked()
+
+            'Sjekker tilgang her hver gang Journal gjenåpnees
+            Dim globalInst As OpusGlobal = OpusGlobal.Instance()
+
+            If (PermissionProvider.HasAccess(
+                   OpusGlobal.Instance.Permission, Main.Entity.JOURNAL, Main.Permission.VIEW)) Then
+
+                If (globalInst.HasAccessToActiveCustomer() = False) Then
+                    If (HasUserAccessToPatient(sender, e) = False) Then
+                        If (globalInst.ActiveCustomer.RespEmployee_ID <> globalInst.ActiveEmployee.ActorID) Then
+                            UserMessage.ShowError(UpgradeSupport.LoadResString("strJournalPermissionToSelectPatient"))
+                        Else
+                            UserMessage.ShowError(UpgradeSupport.LoadResString("strJournalPermissionToOpenDenied"))
+                        End If
+                        Me.Close()
+                        Exit Sub
+                    End If
+                End If
+            Else
+                UserMessage.ShowError(UpgradeSupport.LoadResString("strJournalPermissionToOpenDenied"))
+                Me.Close()
+            End If
+    End Sub
+
+    Private Sub ResetAllFiltersButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        'Ikke reset filter på lønnsart ved resett av alle andre filtre.
+        Status1.MtBackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        Status1.MtTag = ""
+        mtFilterButton.CheckState = CheckState.Unchecked
+
+        ResetFilters()
+
+        gruppeVisning = ""
+        JusterHori()
+
+        VelgFraBase(True, False)
+    End Sub
 End Class
 
 End Namespace

@@ -110,5 +110,45 @@ Partial Public Class Journal
 
     End Sub
 
+
+    Private Function RevInfridd(ByVal lngJRID As Integer, ByVal FaktID As Integer) As Boolean
+        If UserMessage.ShowWarningQuestion(Me, LoadResString(9126)) = Windows.Forms.DialogResult.Yes Then
+            Dim rsB As Recordset = New Recordset
+            Dim strSQLQuery As String
+            rsB.Open("Select PID, Bel, RestBel,Betalt from betaling where ID = " & FaktID, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            If Not rsB.EOF Then
+                'UTVIDET 16.08.2012: Medlemskontingent
+                'Hent summen av hoved- og tilleggstarifer for en pid for valgt faktura:
+                Dim rsC As Recordset = New Recordset
+                strSQLQuery = "SELECT SUM(Hon) AS TotalAmount FROM Journal WHERE Kode IN (3200, " & PUB_HTARIF & ", " & PUB_TTARIF_1 & ", " & PUB_TTARIF_2 & ", " & PUB_TTARIF_3 & ") And PID = " & rsB.Fields("PID").Value & " And FaktID = " & FaktID
+                rsC.Open(strSQLQuery, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+
+                Dim dblTheHonoar As Double
+                If Not rsC.EOF Then
+                    ' SUM gives NULL when no rows match, so the total then stays 0.
+                    If Not IsDBNull(rsC.Fields("totalamount").Value) Then
+                        dblTheHonoar = rsC.Fields("totalamount").Value
+                    End If
+                End If
+                rsC.Close()
+                rsC = Nothing
+                'slutt på medlemskontingent-utvidelsen 16.08.2012
+
+                rsB.Fields("RestBel").Value = rsB.Fields("Bel").Value + dblTheHonoar
+                If rsB.Fields("RestBel").Value > 0 Then
+                    rsB.Fields("Betalt").Value = False
+                End If
+                rsB.Update()
+
+                RevInfridd = True
+            Else
+                ErrMod.ErrFantIkke()
+            End If
+            modFaktura.DeleteDivisionPayment(lngJRID)
+
+            rsB.Close()
+            rsB = Nothing
+        End If
+    End Function
 End Class
 End Namespace

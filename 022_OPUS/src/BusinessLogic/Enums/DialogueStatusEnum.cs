@@ -6,6 +6,8 @@ namespace OPUS.BusinessLogic.Enums
         NOT_SET = 0,
         UNREAD = 1,
         READ = 2,
-        ANSWERD = 3
+        ANSWERD = 3,
+        // 007's Journal (s8): replies sent in bulk; the next free value.
+        ResponseIsSentInBolk = 4
     }
 }

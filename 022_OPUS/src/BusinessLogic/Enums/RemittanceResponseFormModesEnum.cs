@@ -3,6 +3,8 @@ namespace OPUS.BusinessLogic.Enums
 {
     public enum RemittanceResponseFormModesEnum
     {
-
+        // 007's Journal (s8): the reply to several referrals, the cancel.
+        MultipleRemittancesResponse = 1,
+        Cancel = 2
     }
 }

@@ -11,6 +11,9 @@ namespace OPUS.BusinessLogic.Enums
         MODIFIED = 6,
         MODIFICATION = 7,
         WAITING_TO_BE_MODIFIED = 8,
-        CREATED_NOT_SEND = 9
+        CREATED_NOT_SEND = 9,
+        // 007's Journal (s8): Canceled is CANCELLED; a reply the patient deleted has no value: the next free one.
+        Canceled = CANCELLED,
+        DeletedByPatient = 10
     }
 }

@@ -4,6 +4,8 @@ namespace OPUS.BusinessLogic.Enums
     public enum RemittanceServiceTypeEnum
     {
         CANCELLATION = 1,
-        DELETE = 2
+        DELETE = 2,
+        // 007's Journal (s8): the referral read from the database; the next free value.
+        FromDB = 3
     }
 }

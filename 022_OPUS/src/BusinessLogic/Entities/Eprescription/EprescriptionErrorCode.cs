@@ -21,6 +21,9 @@ namespace OPUS.BusinessLogic.Entities.Eprescription
         AllGood = OK,
         PatientNotSubscribed = 10,
         // 006's e-prescription list (EprescriptionNorwayViewModel) names OK NoErrorOccurred.
-        NoErrorOccurred = OK
+        NoErrorOccurred = OK,
+        // 007's Journal (s8): OK as CodeOk; the FM library not found has no FM code: new.
+        CodeOk = OK,
+        FMLibNotFound = 11
     }
 }

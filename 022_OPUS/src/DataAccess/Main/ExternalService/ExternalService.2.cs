@@ -50,7 +50,9 @@ namespace OPUS.DataAccess.Main.ExternalService
             Hpr,
             // new: 032's frmFMNotifications reads the administration inbox of the e-prescription module (FM) under
             // this service; no member here stands for it.
-            ScriptCentral
+            ScriptCentral,
+            // 007's Journal (s8): the e-prescription service under another name.
+            EPrecription = eRecept
         }
 
         public enum ButtonName

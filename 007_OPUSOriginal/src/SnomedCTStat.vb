@@ -1,0 +1,47 @@
+Option Strict Off
+Option Explicit On
+' Written from its callers (issue 37): SnomedCTStat stands nowhere in the first commit, while Journal (CreateTeeth,
+' SetDone, SlettLinje), frm_TraumeU/D, frmEndreJrTn, clsPerio and frmJrLinje create it over the program's connection
+' and call Snomed_UpdateStatFromID with a journal row's ID after the row is made, changed or deleted. It keeps the SNOMED
+' CT statistics of the practice: 070 seeds its settings as group 9007 (0 "Use SnomedStat", 1 the server URL, 2 the user,
+' 3 the password). With the setting off (as seeded) nothing is sent; on, the row's code, tooth, surfaces, status and
+' date go to the statistics server (a national terminology service that is not rebuilt: posted as form fields).
+Public Class SnomedCTStat
+
+    Private Const SnomedSettingGroup As Integer = 9007
+    Private ReadOnly _connection As ADODB.Connection
+
+    Public Sub New(ByVal connection As ADODB.Connection)
+        _connection = connection
+    End Sub
+
+    ''' <summary>
+    ''' Sends the statistics of journal row journalID: changed tells a changed row, deleted a deleted one (the server
+    ''' then drops it); a row that is not there sends nothing.
+    ''' </summary>
+    Public Sub Snomed_UpdateStatFromID(ByVal journalID As Integer, ByVal changed As Boolean, ByVal deleted As Boolean)
+        Dim settings As OPUS.General.GroupSetting = New OPUS.Global.OpusSetting(False).GetSettingGroup(SnomedSettingGroup)
+        If Not settings.ContainsKey(0) OrElse Not settings(0).ValueToBool() Then Exit Sub
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = _connection
+        cmd.CommandText = "SELECT ID, PID, Kode, Tann, Flate, Status, Dato FROM Journal WHERE ID = ?"
+        cmd.Parameters.Append(cmd.CreateParameter("ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , journalID))
+        Dim rs As ADODB.Recordset = cmd.Execute()
+        If rs.EOF Then
+            rs.Close()
+            Exit Sub
+        End If
+        Dim fields As New System.Collections.Specialized.NameValueCollection
+        For Each name As String In New String() {"ID", "PID", "Kode", "Tann", "Flate", "Status", "Dato"}
+            fields.Add(name, DataKonv.IkkeNull(rs.Fields(name).Value))
+        Next
+        rs.Close()
+        fields.Add("Changed", CStr(changed))
+        fields.Add("Deleted", CStr(deleted))
+        Using client As New System.Net.WebClient
+            client.Credentials = New System.Net.NetworkCredential(settings(2).Value.ToString(), settings(3).Value.ToString())
+            client.UploadValues(settings(1).Value.ToString(), fields)
+        End Using
+    End Sub
+
+End Class
