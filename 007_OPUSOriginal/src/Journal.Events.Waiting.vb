@@ -17,294 +17,18 @@ Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
 
-
-#Region "Filters: the grid is fetched again with the boxes' new state"
-    ' VelgFraBase reads the filter boxes (chkVis1_4 planned steps, chkVis1_6 deleted rows, chkVis1_7 teeth, chkVis2_1..5
-    ' the sums), so a click fetches the grid again.
-    Private Sub chkVis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _
-        chkVis1_1.Click, _
-        chkVis1_2.Click, _
-        chkVis1_3.Click, _
-        chkVis1_4.Click, _
-        chkVis1_5.Click, _
-        chkVis1_6.Click, _
-        chkVis1_7.Click, _
-        chkVis2_1.Click, _
-        chkVis2_2.Click, _
-        chkVis2_3.Click, _
-        chkVis2_4.Click, _
-        chkVis2_5.Click, _
-        chkVis2_6.Click, _
-        chkVis2_7.Click, _
-        chkVis2_8.Click, _
-        chkVis2_9.Click, _
-        chkVis2_10.Click, _
-        chkVis2_11.Click, _
-        chkVis2_12.Click, _
-        chkVis2_13.Click, _
-        chkVis2_14.Click, _
-        chkVis2_15.Click, _
-        chkVis2_16.Click
-        VelgFraBase(True, False)
+    ' From Journal.Events.vb; waits for: 'PrintDiagnostic' is not a member of 'frmDKDiagnostic'.
+    ' The row's DKDFG printed (frmDKDiagnostic's print-only button): waits for frmDKDiagnostic.PrintDiagnostic (frmDKDiagnostic.Waiting.vb).
+    Friend Sub mnuPrintDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Click
+        frmDKDiagnostic.DefInstance.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
+        frmDKDiagnostic.DefInstance.Show()
+        frmDKDiagnostic.DefInstance.PrintDiagnostic()
+        frmDKDiagnostic.DefInstance.Close()
+        frmDKDiagnostic.DefInstance = Nothing
     End Sub
 
-    ' Search (shown beside the two dates for actors that are not patients): the grid is fetched again for the dates,
-    ' which VelgFraBase reads (cboDato1/cboDato2, the end date taken a day forward).
-    Private Sub cmdSearch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSearch.Click
-        VelgFraBase(True, False)
-    End Sub
-
-#End Region
-
-#Region "New journal lines"
-    ' Graded caries (KariesM, opened by cmdDiag11 in graded mode): grade N of code 10000 goes in CodeY, as the record
-    ' graphics' caries menu raises {10000, N, 2}; then the refresh of cmdDiag_MouseDown.
-    Friend Sub _mKaries_1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_1.Click
-        InitNyJrLn(10000, 0, False, 1, Nothing, 0, 1, Nothing)
-        RefreshAfterNewLine()
-    End Sub
-    Friend Sub _mKaries_1_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_1.Popup
-        _mKaries_1_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub _mKaries_2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_2.Click
-        InitNyJrLn(10000, 0, False, 2, Nothing, 0, 1, Nothing)
-        RefreshAfterNewLine()
-    End Sub
-    Friend Sub _mKaries_2_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_2.Popup
-        _mKaries_2_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub _mKaries_3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_3.Click
-        InitNyJrLn(10000, 0, False, 3, Nothing, 0, 1, Nothing)
-        RefreshAfterNewLine()
-    End Sub
-    Friend Sub _mKaries_3_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_3.Popup
-        _mKaries_3_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub _mKaries_4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_4.Click
-        InitNyJrLn(10000, 0, False, 4, Nothing, 0, 1, Nothing)
-        RefreshAfterNewLine()
-    End Sub
-    Friend Sub _mKaries_4_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_4.Popup
-        _mKaries_4_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub _mKaries_5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_5.Click
-        InitNyJrLn(10000, 0, False, 5, Nothing, 0, 1, Nothing)
-        RefreshAfterNewLine()
-    End Sub
-    Friend Sub _mKaries_5_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_5.Popup
-        _mKaries_5_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub _mKaries_6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_6.Click
-        InitNyJrLn(10000, 0, False, 6, Nothing, 0, 1, Nothing)
-        RefreshAfterNewLine()
-    End Sub
-    Friend Sub _mKaries_6_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_6.Popup
-        _mKaries_6_Click(eventSender, eventArgs)
-    End Sub
-
-    Private Sub RefreshAfterNewLine()
-        VisTenner()
-        VelgFraBase(True, False)
-        OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
-    End Sub
-
-    ' Findings (mFunn, from cmdFunn1): general, endo, perio, as the therapy menu's 30100/30101/30102.
-    Friend Sub mFGen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFGen.Click
-        InitNyJrLn(30000, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mFGen_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFGen.Popup
-        mFGen_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mFEndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFEndo.Click
-        InitNyJrLn(30001, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mFEndo_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFEndo.Popup
-        mFEndo_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mFPerio_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFPerio.Click
-        InitNyJrLn(30002, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mFPerio_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFPerio.Popup
-        mFPerio_Click(eventSender, eventArgs)
-    End Sub
-
-    ' Epicrises and referrals as InitNyJrLn builds them: 22803 general (frmEpicrisis), 22806 surgery, 22801 endo
-    ' (frm_rptEndo), 22100 referral (HenvNy).
-    Friend Sub mGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mGenEpi.Click
-        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mGenEpi_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mGenEpi.Popup
-        mGenEpi_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mnuGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGenEpi.Click
-        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mnuGenEpi_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGenEpi.Popup
-        mnuGenEpi_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub GenEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GenEpikrise.Click
-        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub GenEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GenEpikrise.Popup
-        GenEpikrise_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mSurgeryEpicrisis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSurgeryEpicrisis.Click
-        InitNyJrLn(22806, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mSurgeryEpicrisis_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSurgeryEpicrisis.Popup
-        mSurgeryEpicrisis_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mEpiEndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEpiEndo.Click
-        InitNyJrLn(22801, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mEpiEndo_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEpiEndo.Popup
-        mEpiEndo_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisning.Click
-        InitNyJrLn(22100, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisning.Popup
-        mHenvisning_Click(eventSender, eventArgs)
-    End Sub
-
-    ' A treatment chosen in the record graphics: {code, sub-value (caries grade), action}.
-    Private Sub JournalStatus1_TreatmentSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.TreatmentSelected
-        InitNyJrLn(CShort(e(0)), 0, False, CShort(e(1)), Nothing, 0, 1, Nothing)
-        RefreshAfterNewLine()
-    End Sub
-
-    ' A received epicrisis or referral is registered as MotEpikrise and OpenReceivedReferal do.
-    Friend Sub mMotEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mMotEpikrise.Click
-        MotEpikrise_Click(eventSender, eventArgs)
-    End Sub
-    Friend Sub mMotEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mMotEpikrise.Popup
-        mMotEpikrise_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mnuMottattGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattGenEpi.Click
-        MotEpikrise_Click(eventSender, eventArgs)
-    End Sub
-    Friend Sub mnuMottattGenEpi_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattGenEpi.Popup
-        mnuMottattGenEpi_Click(eventSender, eventArgs)
-    End Sub
-
-    Friend Sub mnuMottattHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisning.Click
-        OpenReceivedReferal()
-    End Sub
-    Friend Sub mnuMottattHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisning.Popup
-        mnuMottattHenvisning_Click(eventSender, eventArgs)
-    End Sub
-
-#End Region
-
-#Region "Menu choices that open what their names carry"
-    Friend Sub mnuRemittanceHalsonet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceHalsonet.Click
-        ShowRemittanceHalsonet()
-    End Sub
-
-    Friend Sub mnuRemittanceResponse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceResponse.Click
-        ShowRemittanceResponse()
-    End Sub
-
-    Friend Sub mnuRemittanceCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceCancel.Click
-        CancelRemittance()
-    End Sub
-
-    Friend Sub mnuShowDialogue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowDialogue.Click
-        ShowElectronicDialogue()
-    End Sub
-
-    ' The journal printout dialog, as the planned print's patient list opens it.
-    Friend Sub JournalM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Click
-        Dim frmJrn As New frm_rptJournal
-        frmJrn.ShowDialog()
-    End Sub
-    Friend Sub JournalM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Popup
-        JournalM_Click(eventSender, eventArgs)
-    End Sub
-
-    ' The row's amount (frmEndreJrBel writes it into objJr.rs); the grid is fetched again, as after the row menu.
-    Friend Sub mAEndreBel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBel.Click
-        Dim f As New frmEndreJrBel
-        f.ShowDialog()
-        VelgFraBase(True, False)
-    End Sub
-    Friend Sub mAEndreBel_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBel.Popup
-        mAEndreBel_Click(eventSender, eventArgs)
-    End Sub
-
-    ' A mouse button released over the grid opens the row menus (ShowRightClickMenu) for the cell under the pointer.
-    Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DV.MouseUp
-        Dim hit As DataGridView.HitTestInfo = DV.HitTest(e.X, e.Y)
-        ShowRightClickMenu(hit.RowIndex, hit.ColumnIndex, e.Button)
-    End Sub
-
-#End Region
-
-#Region "Buttons and menus whose members wait (s6-e)"
-    ' The settlement button (cmdStart 10, shown for OpusLang 0, 1 and 4 in the performed-treatment views) runs
-    ' cmdStart_Action's case 10 (HELFO, FK or Icelandic settlement), as every cmdStart button does.
-    Private Sub _cmdStart_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cmdStart_10.Click
-        cmdStart_Action(sender, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 0, 0, 0))
-    End Sub
-
-    ' The picture panel beside the grid follows the grid's width (ResizeXrayPanel's slider-only path).
-    Private Sub DV_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles DV.Resize
-        ResizeXrayPanel(True)
-    End Sub
-
-    ' Change the referring dentist (mStatus): a journal line of code oKodeChangedReferencingDentist (22151), as the menu's
-    ' other choices add theirs through InitNyJrLn.
-    Friend Sub mChangeRefDentist_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeRefDentist.Click
-        InitNyJrLn(oKodeChangedReferencingDentist, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mChangeRefDentist_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeRefDentist.Popup
-        mChangeRefDentist_Click(eventSender, eventArgs)
-    End Sub
-
-    ' The orthodontic referral of the performed-treatment print menu: a line of code 29392 (the orthodontic referral code
-    ' JOURNAL1 groups with 22100 and 22150; HenvNy's orthodontic texts), as mHenvisning adds 22100.
-    Friend Sub mHenvisningOrto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisningOrto.Click
-        InitNyJrLn(29392, 0, False, 0, Nothing, 0, 1, Nothing)
-    End Sub
-    Friend Sub mHenvisningOrto_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisningOrto.Popup
-        mHenvisningOrto_Click(eventSender, eventArgs)
-    End Sub
-
-    ' Sign the row (shown for an unsigned row of status U): as SignAllLines signs all of the worker's rows, after the
-    ' same password check, for this row only; then the grid is fetched again.
-    Friend Sub mnuSignJournal_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Click
-        If Not (UpgradeSupport.CheckPassword(UpgradeSupport.OPUS_PW_Type.cPW_Worker, -1, "-1", -1, "-1") = True) Then Exit Sub
-        Dim cmd As New ADODB.Command
-        cmd.ActiveConnection = AdoCon
-        cmd.CommandType = ADODB.CommandTypeEnum.adCmdText
-        cmd.CommandText = "UPDATE Journal SET SignDato = ?, SBID = ? WHERE ID = ? AND SignDato IS NULL AND BID = ?"
-        cmd.Parameters.Append(cmd.CreateParameter("SignDato", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, , Now))
-        cmd.Parameters.Append(cmd.CreateParameter("SBID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , pubWID))
-        cmd.Parameters.Append(cmd.CreateParameter("ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)))
-        cmd.Parameters.Append(cmd.CreateParameter("BID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , pubWID))
-        cmd.Execute()
-        VelgFraBase(True, False)
-    End Sub
-    Friend Sub mnuSignJournal_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Popup
-        mnuSignJournal_Click(eventSender, eventArgs)
-    End Sub
-
-#End Region
-#Region "Print, claim and row menus whose routines wait (s7-M)"
-
+    ' From Journal.Events.vb; waits for: 'NoPrintAll' is not a member of 'Norsk'.
     ' Every invoice of the row's visit (its FaktID), by country: waits for Norsk.NoPrintAll (Norsk.26.Forms.vb) and
     ' modFinsk.FiPrintAll (modFinsk.Forms.vb); Svensk.SEPrintAll builds.
     Friend Sub mnuPrintAll_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Click
@@ -318,35 +42,302 @@ Partial Public Class Journal
                 modFinsk.FiPrintAll(faktID)
         End Select
     End Sub
+
+    ' From Journal.Events.vb; waits for: 'ShowRemittanceResponse' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mnuRemittanceResponse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceResponse.Click
+        ShowRemittanceResponse()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'CancelRemittance' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mnuRemittanceCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceCancel.Click
+        CancelRemittance()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'ShowRightClickMenu' is not declared. It may be inaccessible due to its protection level.
+    ' A mouse button released over the grid opens the row menus (ShowRightClickMenu) for the cell under the pointer.
+    Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DV.MouseUp
+        Dim hit As DataGridView.HitTestInfo = DV.HitTest(e.X, e.Y)
+        ShowRightClickMenu(hit.RowIndex, hit.ColumnIndex, e.Button)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'cmdStart_Action' is not declared. It may be inaccessible due to its protection level.
+    ' The settlement button (cmdStart 10, shown for OpusLang 0, 1 and 4 in the performed-treatment views) runs
+    ' cmdStart_Action's case 10 (HELFO, FK or Icelandic settlement), as every cmdStart button does.
+    Private Sub _cmdStart_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cmdStart_10.Click
+        cmdStart_Action(sender, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mnuPrintAll_Click' is not declared. It may be inaccessible due to its protection level.
     Friend Sub mnuPrintAll_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Popup
         mnuPrintAll_Click(eventSender, eventArgs)
     End Sub
 
-    ' The row's DKDFG printed (frmDKDiagnostic's print-only button): waits for frmDKDiagnostic.PrintDiagnostic (frmDKDiagnostic.Waiting.vb).
-    Friend Sub mnuPrintDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Click
-        frmDKDiagnostic.DefInstance.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
-        frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
-        frmDKDiagnostic.DefInstance.Show()
-        frmDKDiagnostic.DefInstance.PrintDiagnostic()
-        frmDKDiagnostic.DefInstance.Close()
-        frmDKDiagnostic.DefInstance = Nothing
-    End Sub
+    ' From Journal.Events.vb; waits for: 'mnuPrintDKDFG_Click' is not declared. It may be inaccessible due to its protection level.
     Friend Sub mnuPrintDKDFG_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Popup
         mnuPrintDKDFG_Click(eventSender, eventArgs)
     End Sub
 
+    ' From Journal.Events.vb; waits for: 'ShowRemittanceHalsonet' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mnuRemittanceHalsonet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceHalsonet.Click
+        ShowRemittanceHalsonet()
+    End Sub
 
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_5.Click
+        InitNyJrLn(10000, 0, False, 5, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_6.Click
+        InitNyJrLn(10000, 0, False, 6, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    ' Findings (mFunn, from cmdFunn1): general, endo, perio, as the therapy menu's 30100/30101/30102.
+    Friend Sub mFGen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFGen.Click
+        InitNyJrLn(30000, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mFEndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFEndo.Click
+        InitNyJrLn(30001, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mFPerio_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFPerio.Click
+        InitNyJrLn(30002, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    ' Epicrises and referrals as InitNyJrLn builds them: 22803 general (frmEpicrisis), 22806 surgery, 22801 endo
+    ' (frm_rptEndo), 22100 referral (HenvNy).
+    Friend Sub mGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mGenEpi.Click
+        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mnuGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGenEpi.Click
+        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub GenEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GenEpikrise.Click
+        InitNyJrLn(22803, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mSurgeryEpicrisis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSurgeryEpicrisis.Click
+        InitNyJrLn(22806, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mEpiEndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEpiEndo.Click
+        InitNyJrLn(22801, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisning.Click
+        InitNyJrLn(22100, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    ' A treatment chosen in the record graphics: {code, sub-value (caries grade), action}.
+    Private Sub JournalStatus1_TreatmentSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.TreatmentSelected
+        InitNyJrLn(CShort(e(0)), 0, False, CShort(e(1)), Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    ' Change the referring dentist (mStatus): a journal line of code oKodeChangedReferencingDentist (22151), as the menu's
+    ' other choices add theirs through InitNyJrLn.
+    Friend Sub mChangeRefDentist_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeRefDentist.Click
+        InitNyJrLn(oKodeChangedReferencingDentist, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    ' The orthodontic referral of the performed-treatment print menu: a line of code 29392 (the orthodontic referral code
+    ' JOURNAL1 groups with 22100 and 22150; HenvNy's orthodontic texts), as mHenvisning adds 22100.
+    Friend Sub mHenvisningOrto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisningOrto.Click
+        InitNyJrLn(29392, 0, False, 0, Nothing, 0, 1, Nothing)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
     ' The examination form of the performed print menu (its Finnish SV3 submenu is emptied for the other countries, so the
     ' item itself is clicked): a line of code 22250, for which InitNyJrLn opens frmExaminationRpt(FI).
     Friend Sub mnuExaminationForm_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExaminationForm.Click
         InitNyJrLn(22250, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
     ' Extraction of a superfluous tooth: a line of code 29860 (the code whose tooth 022's SjukraSuperfluousHelper gives its
     ' suffix), as the other menus add their codes through InitNyJrLn.
     Friend Sub mnuExSuperfluousTooth_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExSuperfluousTooth.Click
         InitNyJrLn(29860, 0, False, 0, Nothing, 0, 1, Nothing)
     End Sub
 
-#End Region
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    ' The performed-treatment panel (PanelUtf): a button registers a new line of the treatment code its Tag carries
+    ' (InitNyJrLn, as the earlier-treatment menu TidlM registers its codes); a button without a code does
+    ' nothing. No file gives the buttons' codes, so the panel's configuration sets the Tags.
+    Private Sub cmdUtf_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdUtf1.MouseDown, cmdUtf2.MouseDown, cmdUtf3.MouseDown, cmdUtf4.MouseDown, cmdUtf5.MouseDown, cmdUtf6.MouseDown, cmdUtf7.MouseDown, cmdUtf8.MouseDown, cmdUtf9.MouseDown, cmdUtf10.MouseDown, cmdUtf11.MouseDown, cmdUtf12.MouseDown, cmdUtf13.MouseDown, cmdUtf14.MouseDown, cmdUtf15.MouseDown, cmdUtf16.MouseDown, cmdUtf17.MouseDown, cmdUtf18.MouseDown, cmdUtf19.MouseDown, cmdUtf20.MouseDown, cmdUtf21.MouseDown, cmdUtf22.MouseDown, cmdUtf23.MouseDown, cmdUtf24.MouseDown, cmdUtf25.MouseDown, cmdUtf26.MouseDown, cmdUtf27.MouseDown, cmdUtf28.MouseDown, cmdUtf29.MouseDown, cmdUtf30.MouseDown, cmdUtf31.MouseDown, cmdUtf32.MouseDown
+        Dim code As Short = CShort(Val(CStr(If(DirectCast(eventSender, Control).Tag, ""))))
+        If code <= 0 Then Exit Sub
+        InitNyJrLn(code, 0, False, 0, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    ' Graded caries (KariesM, opened by cmdDiag11 in graded mode): grade N of code 10000 goes in CodeY, as the record
+    ' graphics' caries menu raises {10000, N, 2}; then the refresh of cmdDiag_MouseDown.
+    Friend Sub _mKaries_1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_1.Click
+        InitNyJrLn(10000, 0, False, 1, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_2.Click
+        InitNyJrLn(10000, 0, False, 2, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_3.Click
+        InitNyJrLn(10000, 0, False, 3, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_4.Click
+        InitNyJrLn(10000, 0, False, 4, Nothing, 0, 1, Nothing)
+        RefreshAfterNewLine()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: '_mKaries_4_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_4_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_4.Popup
+        _mKaries_4_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: '_mKaries_5_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_5_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_5.Popup
+        _mKaries_5_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: '_mKaries_6_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_6_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_6.Popup
+        _mKaries_6_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mFGen_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mFGen_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFGen.Popup
+        mFGen_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mFEndo_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mFEndo_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFEndo.Popup
+        mFEndo_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mFPerio_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mFPerio_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mFPerio.Popup
+        mFPerio_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mGenEpi_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mGenEpi_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mGenEpi.Popup
+        mGenEpi_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mnuGenEpi_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mnuGenEpi_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGenEpi.Popup
+        mnuGenEpi_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'GenEpikrise_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub GenEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GenEpikrise.Popup
+        GenEpikrise_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mSurgeryEpicrisis_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mSurgeryEpicrisis_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSurgeryEpicrisis.Popup
+        mSurgeryEpicrisis_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mEpiEndo_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mEpiEndo_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mEpiEndo.Popup
+        mEpiEndo_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mHenvisning_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisning.Popup
+        mHenvisning_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'MotEpikrise_Click' is not declared. It may be inaccessible due to its protection level.
+    ' A received epicrisis or referral is registered as MotEpikrise and OpenReceivedReferal do.
+    Friend Sub mMotEpikrise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mMotEpikrise.Click
+        MotEpikrise_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'MotEpikrise_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mnuMottattGenEpi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattGenEpi.Click
+        MotEpikrise_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'OpenReceivedReferal' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mnuMottattHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisning.Click
+        OpenReceivedReferal()
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mChangeRefDentist_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mChangeRefDentist_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mChangeRefDentist.Popup
+        mChangeRefDentist_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mHenvisningOrto_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mHenvisningOrto_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mHenvisningOrto.Popup
+        mHenvisningOrto_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: '_mKaries_1_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_1_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_1.Popup
+        _mKaries_1_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: '_mKaries_2_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_2_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_2.Popup
+        _mKaries_2_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: '_mKaries_3_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub _mKaries_3_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_3.Popup
+        _mKaries_3_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mMotEpikrise_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mMotEpikrise_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mMotEpikrise.Popup
+        mMotEpikrise_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mnuMottattGenEpi_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mnuMottattGenEpi_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattGenEpi.Popup
+        mnuMottattGenEpi_Click(eventSender, eventArgs)
+    End Sub
+
+    ' From Journal.Events.vb; waits for: 'mnuMottattHenvisning_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub mnuMottattHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisning.Popup
+        mnuMottattHenvisning_Click(eventSender, eventArgs)
+    End Sub
+
+    ' waits for: JOURNAL1.DeletePartialInvoice (JOURNAL1.8.Gaps.vb)
+    ' The row's part invoice deleted (JOURNAL1.DeletePartialInvoice over the row and its invoice), then the grid again.
+    Friend Sub mDeletePartInvoice_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Click
+        If objJr.rs.EOF Then Exit Sub
+        JOURNAL1.DeletePartialInvoice(CInt(objJr.rs.Fields("ID").Value), CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)))
+        VelgFraBase(True, False)
+    End Sub
+    Friend Sub mDeletePartInvoice_Popup(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Popup
+        mDeletePartInvoice_Click(eventSender, eventArgs)
+    End Sub
 End Class

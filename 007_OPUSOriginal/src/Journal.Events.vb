@@ -600,4 +600,95 @@ Partial Public Class Journal
         mnuGetPreRequest_Click(eventSender, eventArgs)
     End Sub
 #End Region
+
+    ' VelgFraBase reads the filter boxes (chkVis1_4 planned steps, chkVis1_6 deleted rows, chkVis1_7 teeth, chkVis2_1..5
+    ' the sums), so a click fetches the grid again.
+    Private Sub chkVis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _
+        chkVis1_1.Click, _
+        chkVis1_2.Click, _
+        chkVis1_3.Click, _
+        chkVis1_4.Click, _
+        chkVis1_5.Click, _
+        chkVis1_6.Click, _
+        chkVis1_7.Click, _
+        chkVis2_1.Click, _
+        chkVis2_2.Click, _
+        chkVis2_3.Click, _
+        chkVis2_4.Click, _
+        chkVis2_5.Click, _
+        chkVis2_6.Click, _
+        chkVis2_7.Click, _
+        chkVis2_8.Click, _
+        chkVis2_9.Click, _
+        chkVis2_10.Click, _
+        chkVis2_11.Click, _
+        chkVis2_12.Click, _
+        chkVis2_13.Click, _
+        chkVis2_14.Click, _
+        chkVis2_15.Click, _
+        chkVis2_16.Click
+        VelgFraBase(True, False)
+    End Sub
+
+    ' Search (shown beside the two dates for actors that are not patients): the grid is fetched again for the dates,
+    ' which VelgFraBase reads (cboDato1/cboDato2, the end date taken a day forward).
+    Private Sub cmdSearch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSearch.Click
+        VelgFraBase(True, False)
+    End Sub
+
+    Private Sub RefreshAfterNewLine()
+        VisTenner()
+        VelgFraBase(True, False)
+        OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
+    End Sub
+
+    Friend Sub mnuShowDialogue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowDialogue.Click
+        ShowElectronicDialogue()
+    End Sub
+
+    ' The journal printout dialog, as the planned print's patient list opens it.
+    Friend Sub JournalM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Click
+        Dim frmJrn As New frm_rptJournal
+        frmJrn.ShowDialog()
+    End Sub
+
+    Friend Sub JournalM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Popup
+        JournalM_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The row's amount (frmEndreJrBel writes it into objJr.rs); the grid is fetched again, as after the row menu.
+    Friend Sub mAEndreBel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBel.Click
+        Dim f As New frmEndreJrBel
+        f.ShowDialog()
+        VelgFraBase(True, False)
+    End Sub
+
+    Friend Sub mAEndreBel_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBel.Popup
+        mAEndreBel_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The picture panel beside the grid follows the grid's width (ResizeXrayPanel's slider-only path).
+    Private Sub DV_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles DV.Resize
+        ResizeXrayPanel(True)
+    End Sub
+
+    ' Sign the row (shown for an unsigned row of status U): as SignAllLines signs all of the worker's rows, after the
+    ' same password check, for this row only; then the grid is fetched again.
+    Friend Sub mnuSignJournal_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Click
+        If Not (UpgradeSupport.CheckPassword(UpgradeSupport.OPUS_PW_Type.cPW_Worker, -1, "-1", -1, "-1") = True) Then Exit Sub
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = AdoCon
+        cmd.CommandType = ADODB.CommandTypeEnum.adCmdText
+        cmd.CommandText = "UPDATE Journal SET SignDato = ?, SBID = ? WHERE ID = ? AND SignDato IS NULL AND BID = ?"
+        cmd.Parameters.Append(cmd.CreateParameter("SignDato", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, , Now))
+        cmd.Parameters.Append(cmd.CreateParameter("SBID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , pubWID))
+        cmd.Parameters.Append(cmd.CreateParameter("ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)))
+        cmd.Parameters.Append(cmd.CreateParameter("BID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , pubWID))
+        cmd.Execute()
+        VelgFraBase(True, False)
+    End Sub
+
+    Friend Sub mnuSignJournal_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Popup
+        mnuSignJournal_Click(eventSender, eventArgs)
+    End Sub
 End Class

@@ -3662,18 +3662,18 @@ Partial Public Class Journal
         OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
     End Sub
 
-    ' From Journal.14.vb; waits for: 'FilesColPopup_GeneralJournalRecord' is not declared. It may be inaccessible due to its protection level.
-    Private Sub FilesColPopup()
-
-        FilesColPopup_GeneralJournalRecord()
-
-    End Sub
-
     ' From Journal.14.vb; waits for: 'SlettLinje' is not declared. It may be inaccessible due to its protection level.
     Private Sub RemoveReport_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         If UserMessage.ShowWarningQuestionOKCancel(Me, ProjectResources.strRemoveReportQuestion) = System.Windows.Forms.DialogResult.OK Then
             SlettLinje()
         End If
+    End Sub
+
+    ' From Journal.14.vb; waits for: 'FilesColPopup_GeneralJournalRecord' is not declared. It may be inaccessible due to its protection level.
+    Private Sub FilesColPopup()
+
+        FilesColPopup_GeneralJournalRecord()
+
     End Sub
 
     ' From Journal.16.vb; waits for: Too many arguments to 'Private Sub InitNyJrLn(HovedKode As Short, TilleggsKode As Short,
@@ -3980,24 +3980,30 @@ Partial Public Class Journal
 
     End Sub
 
+    ' From Journal.5.vb; waits for: 'cmdStart_Action' is not declared. It may be inaccessible due to its protection level.
+    Private Sub cmdStart_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdStart.MouseUp
+        If TypeOf sender Is OpusButton Then
+            Dim button As OpusButton = CType(sender, OpusButton)
+            Select Case button.Name
+                Case "_cmdStart_10"
+                    ' _cmdStart_10 stays disabled while its action runs, so it cannot be started
+                    ' again until the action returns.
+                    _cmdStart_10.Enabled = False
+                    cmdStart_Action(sender, e)
+                    _cmdStart_10.Enabled = True
+                Case Else
+                    cmdStart_Action(sender, e)
+            End Select
+        Else
+            ' Senders that are not OpusButton go straight to the action.
+            cmdStart_Action(sender, e)
+        End If
+    End Sub
+
     ' From Journal.frm.3.vb; waits for: 'mnuShowXML_Click' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub mnuShowXML_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowXML.Popup
 		mnuShowXML_Click(eventSender, eventArgs)
 	End Sub
-
-    ' From JournalProcedures.vb; waits for: 'mSurgeryEpicrisis_Click' is not declared. It may be inaccessible due to its protection level.
-    ''' <summary>
-    ''' Only F2 is handled; other keys are ignored.
-    ''' </summary>
-    Private Sub Journal_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
-        Try
-            Select Case e.KeyCode
-                Case Keys.F2
-                    mSurgeryEpicrisis_Click(sender, e)
-            End Select
-        Catch ex As Exception
-        End Try
-    End Sub
 
     ' From Journal.15.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
     Private Sub cmdDiag_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdDiag7.MouseDown, cmdDiag6.MouseDown, cmdDiag5.MouseDown, cmdDiag4.MouseDown, cmdDiag3.MouseDown, cmdDiag2.MouseDown, cmdDiag16.MouseDown, cmdDiag15.MouseDown, cmdDiag14.MouseDown, cmdDiag13.MouseDown, cmdDiag12.MouseDown, cmdDiag11.MouseDown, cmdDiag10.MouseDown, cmdDiag9.MouseDown, cmdDiag8.MouseDown, cmdDiag1.MouseDown
@@ -4376,6 +4382,13 @@ Partial Public Class Journal
 		End If
 	End Sub
 
+    ' From Journal.5.vb; waits for: 'cmdStart_MouseUp' is not declared. It may be inaccessible due to its protection level.
+    Private Sub ShowPrinterButtonPopUpMenu()
+        ' This fakes a right mouse-up with one click at x = 0, y = 1. The name _cmdStart_2 falls
+        ' to Case Else, so the button is not disabled.
+        cmdStart_MouseUp(_cmdStart_2, New MouseEventArgs(Windows.Forms.MouseButtons.Right, 1, 0, 1, 0))
+    End Sub
+
     ' From Journal.frm.3.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub mTeknikerseddel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTeknikerseddel.Click
 		Call InitNyJrLn(32100, 0, True, 0, Nothing, 0, 1, Nothing)
@@ -4529,6 +4542,18 @@ Partial Public Class Journal
 
     End Sub
 
+    ' From Journal.5.vb; waits for: 'ShowPrinterButtonPopUpMenu' is not declared. It may be inaccessible due to its protection level.
+    Public Sub OpenCommunicationTemplates()
+        ' Both public entry points open the same menu, the one shown for a right click on
+        ' _cmdStart_2.
+        ShowPrinterButtonPopUpMenu()
+    End Sub
+
+    ' From Journal.5.vb; waits for: 'ShowPrinterButtonPopUpMenu' is not declared. It may be inaccessible due to its protection level.
+    Public Sub OpenExternalRemitanceResponse()
+        ShowPrinterButtonPopUpMenu()
+    End Sub
+
     ' From Journal.frm.3.vb; waits for: 'OpenReceivedReferal' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub MotHenvisning_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotHenvisning.Click
         OpenReceivedReferal()
@@ -4589,6 +4614,20 @@ Partial Public Class Journal
 		TEndodoM_Click(eventSender, eventArgs)
 	End Sub
 
+    ' From JournalProcedures.vb; waits for: 'mSurgeryEpicrisis_Click' is not declared. It may be inaccessible due to its protection level.
+    ''' <summary>
+    ''' Only F2 is handled; other keys are ignored.
+    ''' </summary>
+    Private Sub Journal_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+        Try
+            Select Case e.KeyCode
+                Case Keys.F2
+                    mSurgeryEpicrisis_Click(sender, e)
+            End Select
+        Catch ex As Exception
+        End Try
+    End Sub
+
     ' From Journal.frm.3.vb; waits for: 'MotHenvisning_Click' is not declared. It may be inaccessible due to its protection level.
 	Friend Sub MotHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MotHenvisning.Popup
 		MotHenvisning_Click(eventSender, eventArgs)
@@ -4598,43 +4637,4 @@ Partial Public Class Journal
 	Friend Sub mTraume_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTraume.Popup
 		mTraume_Click(eventSender, eventArgs)
 	End Sub
-
-    ' From Journal.5.vb; waits for: 'cmdStart_Action' is not declared. It may be inaccessible due to its protection level.
-    Private Sub cmdStart_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdStart.MouseUp
-        If TypeOf sender Is OpusButton Then
-            Dim button As OpusButton = CType(sender, OpusButton)
-            Select Case button.Name
-                Case "_cmdStart_10"
-                    ' _cmdStart_10 stays disabled while its action runs, so it cannot be started
-                    ' again until the action returns.
-                    _cmdStart_10.Enabled = False
-                    cmdStart_Action(sender, e)
-                    _cmdStart_10.Enabled = True
-                Case Else
-                    cmdStart_Action(sender, e)
-            End Select
-        Else
-            ' Senders that are not OpusButton go straight to the action.
-            cmdStart_Action(sender, e)
-        End If
-    End Sub
-
-    ' From Journal.5.vb; waits for: 'cmdStart_MouseUp' is not declared. It may be inaccessible due to its protection level.
-    Private Sub ShowPrinterButtonPopUpMenu()
-        ' This fakes a right mouse-up with one click at x = 0, y = 1. The name _cmdStart_2 falls
-        ' to Case Else, so the button is not disabled.
-        cmdStart_MouseUp(_cmdStart_2, New MouseEventArgs(Windows.Forms.MouseButtons.Right, 1, 0, 1, 0))
-    End Sub
-
-    ' From Journal.5.vb; waits for: 'ShowPrinterButtonPopUpMenu' is not declared. It may be inaccessible due to its protection level.
-    Public Sub OpenCommunicationTemplates()
-        ' Both public entry points open the same menu, the one shown for a right click on
-        ' _cmdStart_2.
-        ShowPrinterButtonPopUpMenu()
-    End Sub
-
-    ' From Journal.5.vb; waits for: 'ShowPrinterButtonPopUpMenu' is not declared. It may be inaccessible due to its protection level.
-    Public Sub OpenExternalRemitanceResponse()
-        ShowPrinterButtonPopUpMenu()
-    End Sub
 End Class
