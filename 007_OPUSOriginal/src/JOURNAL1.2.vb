@@ -425,7 +425,6 @@ TestBoolen:
         End If
     End Sub
 
-
     Public Sub FillcboISO3950Sites(ByVal cboArea As System.Windows.Forms.ComboBox, Optional ByVal showEmpty As Boolean = False)
         Dim idx As Integer
 

@@ -14,4 +14,228 @@ Partial Public Module JOURNAL1
 
 
 
+
+    Public Sub SetMakulerat(ByVal lngID As Integer, Optional ByVal tmpAdoCon As ADODB.Connection = Nothing)
+
+        On Error GoTo ErrorHandler
+
+        Dim strJR As String
+        Dim strSQL As String
+        Dim lngTmpKode As Integer
+        Dim dblTmpHon As Double
+        Dim ConsultationPrice As Object = Nothing
+        Dim lngKode As Integer
+        Dim Jrec As ADODB.Recordset = Nothing
+        Dim strTmpTekst As String
+        Dim strTmpTekst2 As String
+        Dim strTmpUtskTekst As String
+
+        strJR = ""
+        strSQL = ""
+
+        ' Without a connection, the shared AdoCon is used, and the update then runs outside any
+        ' caller transaction.
+        If Not IsReference(tmpAdoCon) Or tmpAdoCon Is Nothing Then
+            tmpAdoCon = AdoCon
+        End If
+        Jrec = New ADODB.Recordset
+        Jrec.Open("SELECT Kode, Hon, Tekst, UtskTekst, Status FROM Journal WHERE ID = " & lngID, tmpAdoCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        ' If the row is missing, Kode and Hon stay 0 and the texts stay empty, but the UPDATE
+        ' still runs.
+        If Jrec.EOF = False Then
+            lngTmpKode = IkkeNullTall(Jrec.Fields("Kode").Value)
+            dblTmpHon = IkkeNullTall(Jrec.Fields("Hon").Value)
+            strTmpTekst = IkkeNull(Jrec.Fields("Tekst").Value)
+            strTmpTekst2 = IkkeNull(Jrec.Fields("Status").Value)
+            strTmpUtskTekst = IkkeNull(Jrec.Fields("UtskTekst").Value)
+        End If
+        Jrec.Close()
+        Jrec = Nothing
+
+        If dblTmpHon = 0 Then
+            strJR = LoadResString(OpusResources.Salary16) & ": " & strTmpTekst
+        Else
+            strJR = LoadResString(OpusResources.Salary16) & ": " & strTmpTekst & " ; " & ConsultationPrice & " " & CStr(dblTmpHon)
+        End If
+
+
+        If strTmpUtskTekst <> "" Then strTmpUtskTekst = LoadResString(OpusResources.Salary16) & ": " & strTmpUtskTekst
+
+        ' Codes 2000, 2100 and 22910 keep a negated code. For example, 2100 becomes -2100. Every
+        ' other code becomes 0.
+        If lngTmpKode = 2000 Or lngTmpKode = 2100 Or lngTmpKode = 22910 Then
+            lngKode = -1 * lngTmpKode
+        Else
+            lngKode = 0
+        End If
+
+        strJR = SQLFix(strJR)
+        strTmpUtskTekst = SQLFix(strTmpUtskTekst)
+        ' These lengths limit Tekst to 5000 characters and UtskTekst to 80.
+        If Len(strJR) > 5000 Then
+            strJR = Left(strJR, 5000)
+        End If
+        If Len(strTmpUtskTekst) > 80 Then
+            strTmpUtskTekst = Left(strTmpUtskTekst, 80)
+        End If
+
+        strSQL = "UPDATE Journal SET Tekst = '" & strJR & "'" & IIf(strTmpUtskTekst <> "", ", UtskTekst = '" & strTmpUtskTekst & "'", "")
+        ' For status "P", other than codes 1400 to 1402, the old fee is kept in RefHon.
+        If strTmpTekst2 = "P" And (lngTmpKode <> 1400 And lngTmpKode <> 1401 And lngTmpKode <> 1402) Then
+            If dblTmpHon = 0 Then
+                strSQL = strSQL & ", RefHon = NULL"
+            Else
+                ' A decimal comma becomes a point for SQL. For example, 450,5 becomes 450.5.
+                strSQL = strSQL & ", RefHon = " & Replace(CStr(dblTmpHon), ",", ".")
+            End If
+        End If
+        strSQL = strSQL & ", OrgKode = NULL"
+        strSQL = strSQL & ", Kode = " & lngKode
+        ' The voided line is marked never to be invoiced.
+        strSQL = strSQL & ", Fakturert = " & CInt(enumFakturert.Dont_Invoice)
+        strSQL = strSQL & ", Hon = NULL WHERE ID = " & lngID
+
+        tmpAdoCon.Execute(strSQL)
+
+        ' This is reached only if the UPDATE succeeded, because an error jumps past it.
+        MainOpus.Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, lngID, 0, clsAudit.AuditType.Update, clsAudit.AuditEvent.UpdateDentalRecord, clsAudit.AuditSeverity.High, "Update Record PatientID " & GLBPID, False)
+
+        Exit Sub
+ErrorHandler:
+        ' Errors are shown here and not raised, so a caller inside a transaction carries on and
+        ' commits.
+        UserMessage.ShowError(Err.Number & " " & Err.Description & " Journal1: SetMakulerat")
+    End Sub
+
+    Public Function DeleteInvoiceAndOtherPayer(ByVal lngJRID As Integer, ByVal lngFaktID As Integer, ByVal lngPID As Integer, ByVal Plan As Boolean, ByVal bShowMsg As Boolean) As Boolean
+        On Error GoTo ErrorHandler
+
+        Dim AdoCon2 As ADODB.Connection
+        Dim Rec As ADODB.Recordset
+        Dim strSQL As String
+        DeleteInvoiceAndOtherPayer = False
+
+        If OKToDeleteInvoiceOtherPayer(lngJRID, lngFaktID, lngPID, Plan, bShowMsg) = True Then
+
+            System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
+
+            ' A separate connection keeps every write below in one transaction, which the handler
+            ' rolls back on error.
+            AdoCon2 = New ADODB.Connection
+            AdoCon2.ConnectionString = AdoCon.ConnectionString
+            AdoCon2.CommandTimeout = 200
+            AdoCon2.Open()
+            AdoCon2.BeginTrans()
+
+            ' Subscriptions, refund lines and voided lines are all found through FaktID. That is
+            ' why clearing FaktID has to come last.
+            AdoCon2.Execute("UPDATE Abonnement SET Status = 1, Faktdato2 = NULL WHERE Status > 1 AND ABID IN (SELECT AID FROM Journal WHERE FaktID = " & lngFaktID & " AND PID=" & lngPID & ")")
+            AdoCon2.Execute("DELETE FROM Journal WHERE FaktID = " & lngFaktID & " And PID=" & lngPID & " AND KODE IN (" & 7500 & "," & 7501 & ")") 'slett ev refusjon-journalrader
+            AdoCon2.Execute("UPDATE Betaling SET Slettet = 1 WHERE ID = " & lngFaktID) 'dette skal være legeregningenes ID
+
+            Rec = New ADODB.Recordset
+            strSQL = "SELECT ID FROM Journal " & _
+                " WHERE (FaktID = " & lngFaktID & " AND PID = " & lngPID & " AND Kode IN (" & 32003 & " , " & 22000 & " )) " & _
+                " OR (Kode = " & 32004 & " AND AnBetID IN (SELECT AnBetID FROM Journal " & _
+                " WHERE FaktID = " & lngFaktID & " AND PID = " & lngPID & " AND Kode = " & 32003 & "))"
+
+            Rec.Open(strSQL, AdoCon2, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            If Rec.EOF = False Then
+                Do Until Rec.EOF
+                    ' Passing AdoCon2 keeps the voiding inside this transaction.
+                    SetMakulerat(Rec.Fields("ID").Value, AdoCon2)
+                    Rec.MoveNext()
+                Loop
+            End If
+            Rec.Close()
+            Rec = Nothing
+
+            If OpusLang = eLanguage.Danish Then
+                ' The fee transfer and rate reduction are reset only for Danish.
+                AdoCon2.Execute("UPDATE Journal SET TransHon = NULL WHERE FaktID = " & lngFaktID & " AND PID=" & lngPID)
+                AdoCon2.Execute("UPDATE DKDanmarkJournal SET ratereduction = 0 WHERE Journal_ID  IN (SELECT ID FROM Journal WHERE FaktID = " & lngFaktID & " AND PID=" & lngPID & ")")
+            End If
+            AdoCon2.Execute("UPDATE Journal SET Fakturert = 0, FaktID = NULL WHERE FaktID = " & lngFaktID & " And PID=" & lngPID)
+            DeleteDivisionPayment(lngJRID, AdoCon2)
+
+            AdoCon2.CommitTrans()
+            AdoCon2.Close()
+            AdoCon2 = Nothing
+
+            DeleteInvoiceAndOtherPayer = True
+
+            System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+
+        End If
+
+
+        Exit Function
+ErrorHandler:
+        UserMessage.ShowError(Err.Number & " " & Err.Description & vbCrLf & "Journal1: DeleteInvoiceAndOtherPayer")
+        On Error Resume Next
+        ' Resume Next covers the case where AdoCon2 is Nothing because the error happened before
+        ' it was opened.
+        AdoCon2.RollbackTrans()
+        AdoCon2.Close()
+        AdoCon2 = Nothing
+        System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+
+    End Function
+
+    Private Function OKToDeleteInvoiceOtherPayer(ByVal lngJRID As Integer, ByVal lngFaktID As Integer, ByVal lngPID As Integer, ByVal Plan As Boolean, ByVal bShowMsg As Boolean) As Boolean
+        System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
+        Dim Rec As ADODB.Recordset
+        Dim strSQL As String
+        Dim blnOK As Boolean
+        Dim lngBetID As Integer
+
+        ' This is the receipt of the starting journal line, which CheckDeleteNewReceipt compares
+        ' each row against.
+        lngBetID = IkkeNullStringTall(sqlGet("SELECT BetID FROM Journal WHERE ID = " & lngJRID, True, Nothing))
+
+        ' This selects codes 32003 and 22000 on this invoice for this patient. It also selects
+        ' 32004 lines whose AnBetID matches one of those 32003 lines.
+        strSQL = "SELECT AnBetID, ID, Dato, SBID, TVRID, Kode, Tekst, FaktID, BetID, Fakturert, Status, BID, Hon FROM Journal " & _
+            " WHERE (FaktID = " & lngFaktID & " AND PID = " & lngPID & " AND Kode IN (" & 32003 & " , " & 22000 & " )) " & _
+            " OR (Kode = 32004 AND AnBetID IN (SELECT AnBetID FROM Journal " & _
+            " WHERE FaktID = " & lngFaktID & " AND PID = " & lngPID & " AND Kode = " & 32003 & "))"
+
+        Rec = New ADODB.Recordset
+        Rec.Open(strSQL, AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        blnOK = True
+        If Rec.EOF = False Then
+            ' The checks run in order and stop at the first failure, so later checks only see rows
+            ' that passed the earlier ones.
+            Do Until Rec.EOF Or blnOK = False
+                Select Case OpusLang
+                    Case eLanguage.Norwegian, eLanguage.Swedish
+                        If blnOK Then blnOK = CheckDeleteTrygde(IkkeNullTall(Rec.Fields("TVRID").Value), IkkeNullTall(Rec.Fields("Kode").Value))
+                    Case eLanguage.English
+                        Select Case IkkeNullTall(Rec.Fields("Kode").Value)
+                            ' In English, these codes skip the signature check.
+                            Case 22000, 32003, 32004
+                            Case Else
+                                If blnOK Then blnOK = CheckDeleteSign(IkkeNull(Rec.Fields("SBID").Value))
+                        End Select
+                End Select
+
+                If blnOK Then blnOK = CheckDeleteEconomicSoftware(Rec.Fields("ID").Value, IkkeNullTall(Rec.Fields("Kode").Value), IkkeNullTall(Rec.Fields("Hon").Value), IkkeNullTall(Rec.Fields("FaktID").Value), IkkeNull(Rec.Fields("Status").Value))
+                If blnOK Then blnOK = CheckDeleteProvider(Rec.Fields("BID").Value)
+                If blnOK Then blnOK = CheckDeleteDate(Rec.Fields("Dato").Value)
+                If blnOK Then blnOK = CheckDeleteInvoice(Rec.Fields("ID").Value, IkkeNullTall(Rec.Fields("Kode").Value), IkkeNullTall(Rec.Fields("TVRID").Value), IkkeNullTall(Rec.Fields("FaktID").Value), IkkeNull(Rec.Fields("Status").Value)) 'Er koden fakturert pa annen betaler men ikke skal Faktureres ex 22922?
+                If blnOK Then blnOK = CheckDeleteNewInvoice(IkkeNullBool(Rec.Fields("Fakturert").Value), IkkeNullTall(Rec.Fields("FaktID").Value), lngFaktID)
+                If blnOK Then blnOK = CheckDeleteNewReceipt(IkkeNullBool(Rec.Fields("Fakturert").Value), IkkeNullTall(Rec.Fields("FaktID").Value), IkkeNullTall(Rec.Fields("BetID").Value), lngBetID)
+
+                Rec.MoveNext()
+            Loop
+        End If
+
+        Rec.Close()
+        Rec = Nothing
+
+        System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+        ' Any failed check leaves the result False.
+        If blnOK Then OKToDeleteInvoiceOtherPayer = True
+
+    End Function
 End Module

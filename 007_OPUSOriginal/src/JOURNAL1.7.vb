@@ -454,4 +454,91 @@ FindHenvisning_Error:
 		GetJawText = strText
 
 	End Function
+
+    ''' <summary>
+    ''' Entries with code 2100, 2000 or 22000, a nonzero amount or an invoice ID are refused when
+    ''' their ID is at or below HentSisteOvfID() and strStatus is not "P". They are also refused
+    ''' when RecordIsExportedToKasseDagbok holds and the objJr status is not "P". Both export checks
+    ''' run only when that first group holds.
+    ''' </summary>
+    Public Function CheckDeleteEconomicSoftware(ByVal lngJRID As Integer, ByVal lngKode As Integer, ByVal dblAmount As Double, ByVal lngFaktID As Integer, ByVal strStatus As String) As Boolean
+
+        'Checks if record may be deleted
+        'CODE 2100, 2000 and 22000 CAN'T BE DELETED
+        'CAN'T DELETE RECORDS IF THIS IS THE LAST RECORD EXPORTED
+        'OPUS VERSION 10 AND HIGER
+
+
+        If (lngKode = 2100 Or lngKode = 22000 Or lngKode = 2000 Or dblAmount <> 0 _
+            Or lngFaktID > 0) _
+            AndAlso (HentSisteOvfID() >= lngJRID And strStatus <> "P") Then
+            UserMessage.ShowWarning(LoadResString(4048))
+            CheckDeleteEconomicSoftware = False
+
+        ElseIf (lngKode = 2100 Or lngKode = 22000 Or lngKode = 2000 Or dblAmount <> 0 _
+        Or lngFaktID > 0) _
+        AndAlso (RecordIsExportedToKasseDagbok(lngJRID) And objJr.rs.Fields("Status").Value <> "P") Then
+            ' When ProgRegn10 or ProgRegn11 holds, message 4048 is shown as in the first branch;
+            ' otherwise 4161.
+            If ProgRegn10() Or ProgRegn11() Then
+                UserMessage.ShowWarning(LoadResString(4048))
+                CheckDeleteEconomicSoftware = False
+            Else
+                UserMessage.ShowWarning(LoadResString(4161))
+                CheckDeleteEconomicSoftware = False
+            End If
+
+        Else
+            CheckDeleteEconomicSoftware = True
+
+        End If
+
+    End Function
+
+    ''' <summary>
+    ''' Refused when a row with code 2000, 2100, 2200 or 2300 shares a FaktID with a 22000 row whose
+    ''' RefTBID is this entry. Also refused when a 2500 row with CodeX 1 or 3 on this entry's FaktID
+    ''' has been rolled back.
+    ''' </summary>
+    Public Function CheckDeletePayments(ByVal lngJRID As Integer, Optional ByVal tmpAdoCon As ADODB.Connection = Nothing) As Boolean
+        Dim sDBSql As String
+        Dim TmpRs As ADODB.Recordset
+        Dim RolledBack As Boolean
+
+        '# Check if credit is attached to an invoice record.
+        If IsReference(tmpAdoCon) = 0 Or tmpAdoCon Is Nothing Then tmpAdoCon = AdoCon
+        sDBSql = "SELECT ID FROM Journal WHERE KODE IN (" & 2000 & ", " & 2100 & ", " & 2200 & ", " & 2300 & ") AND FaktID IN (SELECT FaktID From Journal WHERE Kode = " & 22000 & " AND RefTBID = " & lngJRID & ")"
+        ' Val turns an empty answer into 0, so no match lets the check continue.
+        If CInt(Val(sqlGet(sDBSql, False, tmpAdoCon))) > 0 Then
+            UserMessage.ShowInformation(LoadResString(4030))
+            Exit Function
+        End If
+
+        '# Check if payment is from Kasse
+        sDBSql = "SELECT ID,SBID FROM Journal WHERE KODE IN (" & 2500 & ") AND CodeX IN (1, 3) AND FaktID IN (SELECT FaktID From Journal WHERE ID = " & lngJRID & ")"
+        TmpRs = New ADODB.Recordset
+        TmpRs.Open(sDBSql, tmpAdoCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        If Not TmpRs.EOF Then
+            ' Stops at the first rolled-back row; later rows are not visited.
+            Do Until TmpRs.EOF = True Or RolledBack
+                If RolledBackRecord(TmpRs.Fields("ID").Value, tmpAdoCon) Then
+                    RolledBack = True
+                End If
+
+                ' Rows with an SBID are passed to SetMakulerat during the check, even when
+                ' deletion is then refused, so this check changes data.
+                If IsDBNull(TmpRs.Fields("SBID").Value) = False Then SetMakulerat(TmpRs.Fields("ID").Value, Nothing)
+                TmpRs.MoveNext()
+            Loop
+        End If
+        TmpRs.Close()
+        TmpRs = Nothing
+        'BILLING
+
+        If RolledBack Then
+            UserMessage.ShowInformation(LoadResString(9131))
+        Else
+            CheckDeletePayments = True
+        End If
+    End Function
 End Module

@@ -335,4 +335,10 @@ Partial Public Class Journal
         End Try
         System.Windows.Forms.Application.DoEvents()
     End Sub
+
+    Private Sub RemoveReport_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If UserMessage.ShowWarningQuestionOKCancel(Me, ProjectResources.strRemoveReportQuestion) = System.Windows.Forms.DialogResult.OK Then
+            SlettLinje()
+        End If
+    End Sub
 End Class

@@ -329,4 +329,262 @@ Partial Public Class Journal
     End Function
 
 
+
+    ''' <summary>
+    ''' Builds the row menu from the record state, shows it, and then acts on the choice that the
+    ''' menu handlers leave in GLBLong.
+    ''' </summary>
+    Private Sub DailyNoticePopup()
+
+        Dim msg As String
+
+        Dim objForm As System.Windows.Forms.Form
+        Dim scriptText As String
+        ' meny ... for skredder.
+
+        SetAllMenuesVisibleFalse()
+
+        mnuAterforJournal.Visible = True
+
+        ' Signed rows never get edit options; only "Tilbakefør journal" stays visible for them.
+        If objJr.rs.Fields("SignDato").Value Is System.DBNull.Value Then
+            If objJr.rs.Fields("Status").Value = "U" Then
+                mnuSignJournal.Visible = True
+            End If
+
+            ' Delete and edit are only offered while Dato is less than 14 days old, measured from
+            ' the current time. For example, a row dated 15 days ago shows none of these items.
+            If objJr.rs.Fields("Dato").Value > Now.AddDays(-14) Then
+                mSlett.Visible = True
+                mEndreBeh.Visible = True
+                mAEndre.Visible = True
+                mAEndreTekst.Visible = True
+                If objJr.rs.Fields("Status").Value = "U" Or _
+                                    objJr.rs.Fields("Status").Value = "STU" Then
+                    ' Changing treatment time is only offered for status "U" or "STU".
+                    mAEndreBehTid.Visible = True
+                End If
+            End If
+        End If
+
+        ' Control.MousePosition is in screen coordinates, so it is converted to coordinates
+        ' relative to the form before the menu is shown.
+        mJrGrid.Show(Me, PointToClient(New System.Drawing.Point(Control.MousePosition.X, Control.MousePosition.Y)))
+
+        ' This lets the menu click handlers run and set GLBLong before it is read below.
+        System.Windows.Forms.Application.DoEvents()
+        If GLBLong <> 0 Then
+            Select Case GLBLong
+
+                Case 1
+
+                    ' GLBLong is cleared first so that a later popup does not repeat this action.
+                    GLBLong = 0
+
+                    msg = ""
+                    Dim selectedRowCount As Integer
+
+                    ' A row counts as selected when its Tag is True. The preview text in the
+                    ' question is only used when exactly one row is selected.
+                    For Each row As DataGridViewRow In DV.Rows
+                        If row.Tag = True Then selectedRowCount += 1
+                    Next
+
+                    If selectedRowCount = 1 Then
+
+                        scriptText = GetShortText(
+                        IkkeNull(objJr.rs.Fields("Tekst").Value).ToString(), 15)
+                        If scriptText <> "" Then
+                            msg = String.Format(LoadResString("str9464"), scriptText)
+                        Else
+                            msg = LoadResString("str4071")
+                        End If
+                    Else
+                        msg = LoadResString("str4071")
+                    End If
+
+
+                    If UserMessage.ShowWarningQuestion(Me, msg) = System.Windows.Forms.DialogResult.Yes Then
+                        SlettLinje()
+                    End If
+
+                Case 2
+                    GLBLong = 0
+                    Dim RadStatus As String
+
+                    RadStatus = CStr(IkkeNull(objJr.rs.Fields("Status").Value))
+                    ' Another employee's row is refused unless its status is "STU" or "STD"; rows
+                    ' with those two statuses can be edited by anyone.
+                    If (objJr.rs.Fields("BID").Value <> pubWID) And (RadStatus <> "STU" And RadStatus <> "STD") Then
+                        UserMessage.ShowInformation(Me, LoadResString(4105))
+                        Exit Sub
+                    Else
+                        Select Case RadStatus
+                            ' Any status not listed here silently opens nothing.
+                            Case "F", "D", "T", "P", "U", "STF", "STD", "STT", "STP", "STU"
+                                objForm = New frmEndreJrTxt
+                                objForm.ShowDialog()
+                        End Select
+                    End If
+                Case 4
+
+                    GLBLong = 0
+                    Dim RadStatus As String
+
+                    RadStatus = CStr(IkkeNull(objJr.rs.Fields("Status").Value))
+                    If (objJr.rs.Fields("BID").Value <> pubWID) And (RadStatus <> "STU" And RadStatus <> "STD") Then
+                        UserMessage.ShowInformation(Me, LoadResString(4105))
+                        Exit Sub
+                    Else
+                        Dim frm As New frmEndreJrTn()
+                        frm.ShowDialog()
+                    End If
+                Case 3
+
+                Case 14
+
+                    If UserMessage.ShowQuestion(LoadResString("str4117")) = Windows.Forms.DialogResult.Yes Then
+
+
+                        Dim jrID As Long = objJr.rs.Fields("ID").Value
+                        ' The 2008 rule set is chosen only when InsuranceSystem is exactly 200807.
+                        Dim vis2008RegelVerk As Boolean = objJr.rs.Fields("InsuranceSystem").Value = 200807
+                        Dim result = pAterforJournal(jrID, vis2008RegelVerk, 0, Nothing, -1)
+
+                        ' On a failed reset, nothing is audited and the grid is not reloaded.
+                        If result = False Then
+                            Exit Sub
+                        End If
+
+                        Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
+                                      CType(jrID, Integer), 0, _
+                                      clsAudit.AuditType.Update, clsAudit.AuditEvent.ResetDentalRecord, clsAudit.AuditSeverity.High, "Reset Record PatientID " & GLBPID, False)
+
+                        ' A successful reset also leaves without reaching VelgFraBase.
+                        Exit Sub
+
+                    End If
+
+                Case 24
+                    GLBLong = 0
+
+                    ' Only the employee who owns the row may change its treatment date, with no
+                    ' status exception.
+                    If objJr.rs.Fields("BID").Value <> pubWID Then
+
+                        UserMessage.ShowInformation(Me, LoadResString(4105))
+                        Exit Sub
+                    End If
+
+                    'Check if Status is Rolled Back
+                    If (RolledBackRecord(CInt(objJr.rs.Fields("ID").Value), Nothing)) Then
+
+
+                        ' GLBDate is how the date dialog receives its starting value. It falls
+                        ' back to Dato when BehDato is empty.
+                        If Not IsDBNull(objJr.rs.Fields("BehDato").Value) Then
+                            GLBDate = CDate(objJr.rs.Fields("BehDato").Value)
+                        Else
+                            GLBDate = CDate(objJr.rs.Fields("Dato").Value)
+                        End If
+
+                        Dim Form_frmJrBehTid_1 As New frmJrBehTid
+
+                        Form_frmJrBehTid_1.jrDato = objJr.rs.Fields("Dato").Value
+                        Form_frmJrBehTid_1.cmdIdag.Visible = False
+                        ' The delete button lets the dialog clear the date; clearing comes back in
+                        ' GLBDate as OADate -1.
+                        Form_frmJrBehTid_1.cmdDelete.Visible = True
+
+                        Form_frmJrBehTid_1.ShowDialog()
+
+                        ' OADate 0 means no change. OADate -1 writes DBNull into BehDato. Any
+                        ' other date is stored as is.
+                        If GLBDate <> System.DateTime.FromOADate(0) Then
+                            If GLBDate = System.DateTime.FromOADate(-1) Then
+                                objJr.rs.Fields("BehDato").Value = System.DBNull.Value
+                            ElseIf IsDate(GLBDate) Then
+                                objJr.rs.Fields("BehDato").Value = GLBDate
+                            End If
+
+                            objJr.rs.Update()
+
+                            Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
+                             CInt(objJr.rs.Fields("ID").Value), 0, _
+                             clsAudit.AuditType.Update, clsAudit.AuditEvent.UpdateDentalRecord, clsAudit.AuditSeverity.High, "Update Record Date/Time " & GLBPID, False)
+
+                        End If
+
+                    Else
+
+                        Select Case BNum(objJr.rs.Fields("InsuranceSystem").Value)
+
+                            ' For these insurance systems, frmNoEndreRefusjon opens instead of the
+                            ' date dialog.
+                            Case 201501, 201601, 201701, 201801, 201901, _
+                                    202001, 202101, 202201, 202301, 202401, _
+                                    202501, 202601
+
+                                If Not IsDBNull(objJr.rs.Fields("BehDato").Value) Then
+                                    GLBDate = CDate(objJr.rs.Fields("BehDato").Value)
+                                Else
+                                    GLBDate = CDate(objJr.rs.Fields("Dato").Value)
+                                End If
+
+                                Dim frm As New frmNoEndreRefusjon
+                                If IsDate(objJr.rs.Fields("BehDato").Value) Then
+                                    frm.DatoTid = objJr.rs.Fields("BehDato").Value
+                                Else
+                                    frm.DatoTid = objJr.rs.Fields("Dato").Value
+                                End If
+                                frm.InsuranceSystem = BNum(objJr.rs.Fields("InsuranceSystem").Value)
+                                frm.ShowDialog()
+                                frm = Nothing
+
+                            Case Else
+
+                                If Not IsDBNull(objJr.rs.Fields("BehDato").Value) Then
+                                    GLBDate = CDate(objJr.rs.Fields("BehDato").Value)
+                                Else
+                                    GLBDate = CDate(objJr.rs.Fields("Dato").Value)
+                                End If
+
+                                Dim Form_frmJrBehTid_1 As New frmJrBehTid
+
+                                Form_frmJrBehTid_1.jrDato = objJr.rs.Fields("Dato").Value
+                                Form_frmJrBehTid_1.cmdIdag.Visible = False
+                                Form_frmJrBehTid_1.cmdDelete.Visible = True
+
+                                Form_frmJrBehTid_1.ShowDialog()
+
+                        End Select
+
+                    End If
+
+                    If GLBDate <> System.DateTime.FromOADate(0) Then
+                        If GLBDate = System.DateTime.FromOADate(-1) Then
+                            objJr.rs.Fields("BehDato").Value = System.DBNull.Value
+                        ElseIf IsDate(GLBDate) Then
+                            objJr.rs.Fields("BehDato").Value = GLBDate
+                        End If
+
+                        objJr.rs.Update()
+
+                        Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, _
+                            CInt(objJr.rs.Fields("ID").Value), 0, _
+                            clsAudit.AuditType.Update, clsAudit.AuditEvent.UpdateDentalRecord, clsAudit.AuditSeverity.High, "Update Record Date/Time " & GLBPID, False)
+
+                    End If
+                    ' GLBDate is put back to the "no change" value so the next dialog does not
+                    ' start from, or write back, a stale date.
+                    GLBDate = System.DateTime.FromOADate(0)
+
+            End Select
+
+            ' The grid reloads after every handled choice, except the paths that leave early with
+            ' Exit Sub.
+            VelgFraBase(True, False)
+        End If
+
+    End Sub
 End Class

@@ -360,4 +360,26 @@ Partial Public Class Journal
         Return Array.IndexOf(codes, kode) >= 0 AndAlso
                OpusGlobal.Instance().Permission.HasAccess(Main.Entity.Dokument, Main.Permission.Modify)
     End Function
+
+    Private Function IsExportedInvoiceRow(id As Integer) As Boolean
+
+        Dim controller As New BusinessLogic.Controllers.JournalController()
+        Dim journalRow As DataRow = controller.GtalsaNixRow(id)
+        ' Only Kode 22000 rows can count as exported invoice rows; every other row returns False.
+        If journalRow("Kode") = 22000S Then
+            Dim invoiceID As Integer = DataKonv.IkkeNullInteger(journalRow("FaktId"))
+            Return BusinessLogic.Facade.Economy.InvoiceExport.IsInvoiceExported(invoiceID)
+        End If
+
+        Return False
+
+    End Function
+
+    Private Function IsInvoiceExported(invoiceRow As DataRow) As Boolean
+        Return CShort(invoiceRow("PurreStatus")) = InvoiceStatus.Sent
+    End Function
+
+    Private Function IsMainInvoice(invoiceRow As DataRow) As Boolean
+        Return CShort(invoiceRow("Type")) = DbInvoice.InvoiceType.MainInvoice
+    End Function
 End Class

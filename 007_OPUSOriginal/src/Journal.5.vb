@@ -69,4 +69,39 @@ Partial Public Class Journal
         OPUS.BusinessLogic.PerformanceLogger.Instance.FeatureStarted("Open periodontic chart", "cmdPerio_Click")
 		StartPerio(True, 0, Nothing, False, True, False, Nothing)
 	End Sub
+
+    Private Sub cmdStart_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdStart.MouseUp
+        If TypeOf sender Is OpusButton Then
+            Dim button As OpusButton = CType(sender, OpusButton)
+            Select Case button.Name
+                Case "_cmdStart_10"
+                    ' _cmdStart_10 stays disabled while its action runs, so it cannot be started
+                    ' again until the action returns.
+                    _cmdStart_10.Enabled = False
+                    cmdStart_Action(sender, e)
+                    _cmdStart_10.Enabled = True
+                Case Else
+                    cmdStart_Action(sender, e)
+            End Select
+        Else
+            ' Senders that are not OpusButton go straight to the action.
+            cmdStart_Action(sender, e)
+        End If
+    End Sub
+
+    Private Sub ShowPrinterButtonPopUpMenu()
+        ' This fakes a right mouse-up with one click at x = 0, y = 1. The name _cmdStart_2 falls
+        ' to Case Else, so the button is not disabled.
+        cmdStart_MouseUp(_cmdStart_2, New MouseEventArgs(Windows.Forms.MouseButtons.Right, 1, 0, 1, 0))
+    End Sub
+
+    Public Sub OpenCommunicationTemplates()
+        ' Both public entry points open the same menu, the one shown for a right click on
+        ' _cmdStart_2.
+        ShowPrinterButtonPopUpMenu()
+    End Sub
+
+    Public Sub OpenExternalRemitanceResponse()
+        ShowPrinterButtonPopUpMenu()
+    End Sub
 End Class

@@ -53,20 +53,6 @@ Partial Public Class Journal
         CancelRemittance()
     End Sub
 
-    ' From Journal.Events.vb; waits for: 'ShowRightClickMenu' is not declared. It may be inaccessible due to its protection level.
-    ' A mouse button released over the grid opens the row menus (ShowRightClickMenu) for the cell under the pointer.
-    Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DV.MouseUp
-        Dim hit As DataGridView.HitTestInfo = DV.HitTest(e.X, e.Y)
-        ShowRightClickMenu(hit.RowIndex, hit.ColumnIndex, e.Button)
-    End Sub
-
-    ' From Journal.Events.vb; waits for: 'cmdStart_Action' is not declared. It may be inaccessible due to its protection level.
-    ' The settlement button (cmdStart 10, shown for OpusLang 0, 1 and 4 in the performed-treatment views) runs
-    ' cmdStart_Action's case 10 (HELFO, FK or Icelandic settlement), as every cmdStart button does.
-    Private Sub _cmdStart_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cmdStart_10.Click
-        cmdStart_Action(sender, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 0, 0, 0))
-    End Sub
-
     ' From Journal.Events.vb; waits for: 'mnuPrintAll_Click' is not declared. It may be inaccessible due to its protection level.
     Friend Sub mnuPrintAll_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Popup
         mnuPrintAll_Click(eventSender, eventArgs)
@@ -328,16 +314,5 @@ Partial Public Class Journal
     ' From Journal.Events.vb; waits for: 'mnuMottattHenvisning_Click' is not declared. It may be inaccessible due to its protection level.
     Friend Sub mnuMottattHenvisning_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMottattHenvisning.Popup
         mnuMottattHenvisning_Click(eventSender, eventArgs)
-    End Sub
-
-    ' waits for: JOURNAL1.DeletePartialInvoice (JOURNAL1.8.Gaps.vb)
-    ' The row's part invoice deleted (JOURNAL1.DeletePartialInvoice over the row and its invoice), then the grid again.
-    Friend Sub mDeletePartInvoice_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Click
-        If objJr.rs.EOF Then Exit Sub
-        JOURNAL1.DeletePartialInvoice(CInt(objJr.rs.Fields("ID").Value), CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)))
-        VelgFraBase(True, False)
-    End Sub
-    Friend Sub mDeletePartInvoice_Popup(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Popup
-        mDeletePartInvoice_Click(eventSender, eventArgs)
     End Sub
 End Class

@@ -691,4 +691,27 @@ Partial Public Class Journal
     Friend Sub mnuSignJournal_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Popup
         mnuSignJournal_Click(eventSender, eventArgs)
     End Sub
+
+    ' A mouse button released over the grid opens the row menus (ShowRightClickMenu) for the cell under the pointer.
+    Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DV.MouseUp
+        Dim hit As DataGridView.HitTestInfo = DV.HitTest(e.X, e.Y)
+        ShowRightClickMenu(hit.RowIndex, hit.ColumnIndex, e.Button)
+    End Sub
+
+    ' The settlement button (cmdStart 10, shown for OpusLang 0, 1 and 4 in the performed-treatment views) runs
+    ' cmdStart_Action's case 10 (HELFO, FK or Icelandic settlement), as every cmdStart button does.
+    Private Sub _cmdStart_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cmdStart_10.Click
+        cmdStart_Action(sender, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    ' waits for: JOURNAL1.DeletePartialInvoice (JOURNAL1.8.Gaps.vb)
+    ' The row's part invoice deleted (JOURNAL1.DeletePartialInvoice over the row and its invoice), then the grid again.
+    Friend Sub mDeletePartInvoice_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Click
+        If objJr.rs.EOF Then Exit Sub
+        JOURNAL1.DeletePartialInvoice(CInt(objJr.rs.Fields("ID").Value), CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)))
+        VelgFraBase(True, False)
+    End Sub
+    Friend Sub mDeletePartInvoice_Popup(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Popup
+        mDeletePartInvoice_Click(eventSender, eventArgs)
+    End Sub
 End Class

@@ -294,6 +294,37 @@ Partial Public Class Journal
     End Sub
 
     ''' <summary>
+    ''' The done button (cmdStart 11): the chosen planned rows of the grid are set done (SetDone: the planned row is
+    ''' hidden and a done copy made), stopping where the Danish price check refuses; then the grid is fetched again.
+    ''' </summary>
+    Private Sub MerkUtført()
+        Dim intSFU, intDanmark, intRev As Short
+        For Each row As DataGridViewRow In DV.SelectedRows
+            Dim id As Integer = CInt(DataKonv.IkkeNullTall(row.Cells(SSCol.ID).Value))
+            If id > 0 AndAlso UCase(DataKonv.IkkeNull(row.Cells(SSCol.Status).Value)) = "P" Then
+                If SetDone(id, intSFU, intDanmark, intRev) = -1 Then Exit For
+            End If
+        Next
+        VelgFraBase(True, False)
+    End Sub
+
+    ''' <summary>
+    ''' The delete button (cmdStart 3): the row the grid points at is deleted (SlettLinje), and the grid fetched again.
+    ''' </summary>
+    Private Sub Slett()
+        If DV.CurrentRow Is Nothing Then
+            UserMessage.ShowWarning(Me, LoadResString(4008))
+            Exit Sub
+        End If
+        Dim id As Integer = CInt(DataKonv.IkkeNullTall(DV.CurrentRow.Cells(SSCol.ID).Value))
+        If id <= 0 Then Exit Sub
+        SeekToJournalRow(id, objJr.rs)
+        If objJr.rs.EOF Then Exit Sub
+        SlettLinje()
+        VelgFraBase(True, False)
+    End Sub
+
+    ''' <summary>
     ''' The teeth of the journal on the old status chart: each surface the rows have diagnosed (DFlate, red), planned
     ''' (PFlate, blue) or done (UFlate, black) is coloured, after the chart is cleared (RensTenner).
     ''' </summary>
@@ -328,6 +359,21 @@ Partial Public Class Journal
         Else
             VisTenner()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The row menu of the grid row a right click chose (ShowRightClickMenu): objJr.rs is put on the row and the row
+    ''' marked chosen (its Tag, as SelectGridRows keeps the selection), then the row menu shows with the items the row
+    ''' allows and acts on the chosen item (DailyNoticePopup). Every Elderix variant shows the same menu.
+    ''' </summary>
+    Private Sub VisPopup(ByVal col As Integer, ByVal row As Integer, ByVal elderixMenu As OPUS.BusinessLogic.Enums.ElderixJournalRightClick)
+        If row < 0 OrElse row >= DV.Rows.Count Then Exit Sub
+        Dim id As Integer = CInt(DataKonv.IkkeNullTall(DV(JOURNAL1.SSCol.ID, row).Value))
+        If id <= 0 Then Exit Sub
+        SeekToJournalRow(id, objJr.rs)
+        If objJr.rs.EOF Then Exit Sub
+        DV.Rows(row).Tag = True
+        DailyNoticePopup()
     End Sub
 
     ''' <summary>

@@ -1,7 +1,8 @@
 Option Strict Off
 Option Explicit On
-' Norsk's counters of the settle button (Journal's cmdStart 10 and VelgFraBase's button colours), which no file holds:
-' written from their callers (issue 37) over the journal lines the same button's HELFO menus list (Journal.6.vb).
+' Norsk's counters of the settle button (Journal's cmdStart 10 and VelgFraBase's button colours) and the claim's invoice
+' SlettLinje asks for, which no file holds: written from their callers (issue 37) over the journal lines the same
+' button's HELFO menus list (Journal.6.vb).
 ' Flags the callers pass that these lines do not need (b1...) narrow nothing.
 Partial Public Module Norsk
 
@@ -33,6 +34,22 @@ Partial Public Module Norsk
         Dim count As Integer = CountJournalLines(priced & " AND (NOT Status IN ('P','STP','STU'))", RID, PID, Nothing)
         delvis = count > 0 AndAlso CountJournalLines(priced & " AND Status IN ('P','STP')", RID, PID, Nothing) > 0
         Return count
+    End Function
+
+    ''' <summary>
+    ''' The invoice (Betaling) a HELFO collective claim or its settlement stands on (SlettLinje refuses to delete a line of
+    ''' it): the FaktID of the claim's row of that code (32000 the claim, 32001 the collective claim) and TVRID; 0 when
+    ''' the claim is not invoiced.
+    ''' </summary>
+    Public Function OppgjorFaktID(ByVal kode As Integer, ByVal tvrID As Integer) As Integer
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = AdoCon
+        cmd.CommandText = "SELECT MAX(FaktID) FROM Journal WHERE Kode = ? AND TVRID = ? AND FaktID > 0"
+        cmd.Parameters.Append(cmd.CreateParameter("Kode", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , kode))
+        cmd.Parameters.Append(cmd.CreateParameter("TVRID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , tvrID))
+        Dim rs As ADODB.Recordset = cmd.Execute()
+        OppgjorFaktID = CInt(DataKonv.IkkeNullTall(rs.Fields(0).Value))
+        rs.Close()
     End Function
 
     ''' <summary>
