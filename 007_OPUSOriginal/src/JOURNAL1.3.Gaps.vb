@@ -1,7 +1,8 @@
 Option Strict Off
 Option Explicit On
-' Left out: members moved unchanged out of JOURNAL1.3.vb; they wait for members of left-out code CheckDeleteEconomicSoftware, CheckDeleteInvoice, pAterforJournal; what stands nowhere: Accepted, GetMessageFromFKAsync, OKToRollBackTVR, OpusResources, ReverseSeClaimMessage, RollBackTVRGetClaimMessageById, SemiAccepted, eLanguage, enumFKGroupStatus, enumFakturert.
-' Re-checked s7-T (with today's forms in): 4 wait, none compiles yet; first errors: RollBackTVR: BC30451 'OKToRollBackTVR' is not declared; SetMakulerat: BC30451 'OpusResources' is not declared; DeleteInvoiceAndOtherPayer: BC30456 'Danish' is not a member of 'eLanguage'; OKToDeleteInvoiceOtherPayer: BC30456 'English' is not a member of 'eLanguage'.
+' Left out: a member moved unchanged out of JOURNAL1.3.vb (re-swept s8, the rest came back): RollBackTVR, the reversal of a
+' Swedish FK claim, waits for OKToRollBackTVR, RollBackTVRGetClaimMessageById, ReverseSeClaimMessage and
+' PatientHandler.GetMessageFromFKAsync (the FK reversal claim and its answer), which stand nowhere.
 Imports Microsoft.VisualBasic.Compatibility
 Imports OPUS.UI.General
 Imports System.Data.SqlClient

@@ -377,4 +377,182 @@ Partial Public Class Journal
             Return Nothing
         End If
     End Function
+
+    Private Sub ShowRemittanceHalsonet()
+        Dim obj As New OpenRemittanceEventArgs
+        obj.Mode = BusinessLogic.Enums.RemittanceFormModesEnum.CreateNewFromAuto
+        Dim opusInstance = OpusGlobal.Instance
+        Dim customer = opusInstance.ActiveCustomer
+        If BusinessLogic.Const.General.UseFM Then
+            Dim prescriptions = GetEPrescriptions()
+
+            ' The referral is not opened when the prescription check refuses. The cave text is
+            ' fetched only after the check passes.
+            If Not CanContinueWithRemittanceOrRemittanceResponse(prescriptions, EPrescriptionDraftTypeMessage.Remittance) Then Exit Sub
+
+            obj.FmCaveText = GetFmCaveText()
+        Else
+            Dim libraryHelper As Object = New Helper.SfmEpicrisisHelper()
+
+            ' If CheckLib fails, the referral is not opened at all. If the library is present but
+            ' SFM is unavailable, the referral still opens without cave and prescription texts.
+            If (libraryHelper.CheckLib()) Then
+                If (libraryHelper.IsSfmAvailable()) Then
+                    obj.FmCaveText = libraryHelper.GetCaveText()
+                    obj.SfmLibText = libraryHelper.GetPrescriptionText()
+                End If
+            Else
+                Exit Sub
+            End If
+        End If
+        Dim hasActiveTbaService As Boolean
+        ' The TBA service is looked up only when the business has an extranet e-mail. Otherwise
+        ' only an active enterprise allows a referral.
+        If (Not String.IsNullOrWhiteSpace(opusInstance.ActiveBusiness.EmailExtranet)) Then
+            hasActiveTbaService = New DataAccess.Main.TbaFetcher().HasActiveTbaServiceWithHerId(opusInstance.ActiveBusiness.ActorID)
+        End If
+        If (opusInstance.ActiveEnterprise.Active OrElse hasActiveTbaService) Then
+            Dim SSN_Validity As Short = General.Functions.ValidateNorwegianSSN(customer.DisplayedPersonalNo)
+            Dim validSSN As Boolean = False
+
+            ' Validation results 0 to 2 and a young D-number count as valid. Any other result is
+            ' accepted only when the patient row is flagged HasTestNumber.
+            If (SSN_Validity < 0 OrElse SSN_Validity > 2) AndAlso SSN_Validity <> ENUM_SSN_VALIDATION.ValidYoung_DNumber Then
+                validSSN = False
+            Else
+                validSSN = True
+            End If
+
+            If validSSN = False Then
+                If Convert.ToBoolean(customer.drActor("HasTestNumber")) Then
+                    validSSN = True
+                End If
+            End If
+
+            ' The number is validated through DisplayedPersonalNo, but PersonalNo must also be
+            ' non-empty and a birth date present.
+            If Not (String.IsNullOrEmpty(customer.PersonalNo)) And Not IsNothing(customer.BirthDate) And validSSN Then
+                MessageBroker.Instance().PostMessage(Me, obj, MessageQueues.Default)
+            Else
+                UserMessage.ShowWarning(LoadResString("frmJournalWarningMessageOpenRemittance"))
+            End If
+        Else
+            UserMessage.ShowWarning(LoadResString("frmJournalWarningMessageOpenRemittanceEnterprise"))
+        End If
+    End Sub
+
+    Private Sub ShowRemittanceResponse(Optional ByVal recordId As Integer = -1, Optional ByVal clinicId As Integer = -1)
+        Dim obj As New OpenRemittanceResponseEventArgs
+        obj.Mode = BusinessLogic.Enums.RemittanceResponseFormModesEnum.MultipleRemittancesResponse
+
+        If BusinessLogic.Const.General.UseFM Then
+            Dim prescriptions = GetEPrescriptions()
+
+            If Not CanContinueWithRemittanceOrRemittanceResponse(prescriptions, EPrescriptionDraftTypeMessage.RemittanceResponse) Then
+                Exit Sub
+            End If
+
+            obj.FmCaveText = GetFmCaveText()
+        Else
+            Dim libraryHelper As Object = New Helper.SfmEpicrisisHelper()
+
+            If Not libraryHelper.CheckLib() Then
+                Exit Sub
+            End If
+
+            If libraryHelper.IsSfmAvailable() Then
+                obj.FmCaveText = libraryHelper.GetCaveText()
+                obj.SfmLibText = libraryHelper.GetPrescriptionText()
+            End If
+        End If
+
+        ' With no record given, the last received referral reply for the active customer is used.
+        ' Item1 is the record ID and Item2 the clinic ID.
+        If recordId = -1 Then
+            Dim getlastremittanceresponseid = BusinessLogic.Facade.RemittanceResponse.GetIdOfLastRemittanceReceived(OpusGlobal.Instance().ActiveCustomer.ActorID)
+            recordId = getlastremittanceresponseid.Item1
+            clinicId = getlastremittanceresponseid.Item2
+        End If
+
+        ' The reply opens only if it belongs to the active business. A caller that passes recordId
+        ' must therefore also pass clinicId, because the default -1 fails this check.
+        If recordId > 0 And clinicId = OpusGlobal.Instance().ActiveBusiness.BLID Then
+            obj.Record_ID = recordId
+            MessageBroker.Instance().PostMessage(Me, obj, MessageQueues.Default)
+        Else
+            UserMessage.ShowInformation(ProjectResources.frmJournal_Info_NoRemittane)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Sjekk om brukeren har flere ubesvarte henvisninger hvor svar skal sendes
+    ''' </summary>
+    Private Function IsMultipleUnrepliedRemittances() As Boolean
+        Dim result As Boolean = False
+        Dim unrepliedRemittances As List(Of Integer) = BusinessLogic.Facade.RemittanceResponse.GtalsaNixIdsOfUnrepliedRemittances(OpusGlobal.Instance.ActiveCustomer.ActorID)
+
+        ' The result is True only for two or more unreplied referrals. None or one gives False.
+        If unrepliedRemittances.Count > 1 Then
+            result = True
+        End If
+        Return result
+    End Function
+
+    Private Sub CancelRemittance()
+        Dim recordId As Integer
+        Dim subType As Integer
+
+        ' The ID and Kode come from the current record of objJr.rs, so the journal cursor must be
+        ' on the row being cancelled.
+        recordId = CType(objJr.rs.Fields("ID").Value, Integer)
+        subType = CType(objJr.rs.Fields("Kode").Value, Integer)
+
+        If subType = BusinessLogic.Enums.JournalSubtypeEnum.RemittanceRefferal Then
+            Dim currentRemittance As Remittance = BusinessLogic.Facade.Remittance.GetRemittanceByRecordID(recordId)
+
+            ' A patient-dentist referral cannot be cancelled once any incoming message in its
+            ' conversation is neither cancelled nor deleted by the patient.
+            ' RefToConversationGUID.Value requires such a referral to have a conversation GUID.
+            If currentRemittance.MessageRoutingType = BusinessLogic.MessageRoutingTypeEnum.Patient_Dentist Then
+                Dim remittances As IEnumerable(Of Remittance)
+                Dim ctrl = New BusinessLogic.Controllers.RemittanceController()
+
+                remittances = ctrl.GetRemittancesByConversationId(currentRemittance.RefToConversationGUID.Value)
+
+                For Each itm As Remittance In remittances
+                    If itm.MessageDirection = BusinessLogic.MessageDirectionEnum.Incoming AndAlso itm.RemittanceStatus <> BusinessLogic.RemittanceStatusEnum.Canceled AndAlso itm.RemittanceStatus <> BusinessLogic.RemittanceStatusEnum.DeletedByPatient Then
+                        UserMessage.ShowInformation(Me, ProjectResources.CancelReadRemittanceMessage)
+                        Return
+                    End If
+                Next
+            End If
+
+            Dim e As New OpenRemittanceEventArgs
+            e.Mode = BusinessLogic.Enums.RemittanceFormModesEnum.Cancel
+            e.ServType = BusinessLogic.Enums.RemittanceServiceTypeEnum.FromDB
+            e.RemittanceGuid = currentRemittance.MessageGUID
+            MessageBroker.Instance().PostMessage(Me, e)
+            Return
+        End If
+
+        ' Subtypes other than referral and referral reply are ignored without any message.
+        If subType = BusinessLogic.Enums.JournalSubtypeEnum.RemittaceResponse Then
+            Dim currentRemittanceResponse As RemittanceResponse = BusinessLogic.Facade.RemittanceResponse.GetRemittanceResponseByRecordID(recordId)
+            Dim e As New OpenRemittanceResponseEventArgs
+            e.Mode = BusinessLogic.Enums.RemittanceResponseFormModesEnum.Cancel
+            e.RemittanceResponse = currentRemittanceResponse
+
+            If currentRemittanceResponse.MessageRoutingType = BusinessLogic.MessageRoutingTypeEnum.Patient_Dentist Then
+                Dim ctrl = New BusinessLogic.Controllers.RemittanceResponseController(False)
+                Dim respons As IEnumerable(Of RemittanceResponse) = ctrl.GetRemittanceResponsesByConversationId(currentRemittanceResponse.RefToConversationGUID.Value)
+                For Each rr As RemittanceResponse In respons
+                    If rr.MessageDirection = BusinessLogic.MessageDirectionEnum.Incoming AndAlso rr.Status <> BusinessLogic.Enums.RemittanceResponseStatusEnum.Canceled AndAlso rr.Status <> BusinessLogic.Enums.RemittanceResponseStatusEnum.DeletedByPatient Then
+                        UserMessage.ShowInformation(Me, ProjectResources.CancelReadRemittanceMessage)
+                        Return
+                    End If
+                Next
+            End If
+            MessageBroker.Instance.PostMessage(Me, e, MessageQueues.Default)
+        End If
+    End Sub
 End Class

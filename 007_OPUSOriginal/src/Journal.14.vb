@@ -341,4 +341,121 @@ Partial Public Class Journal
             SlettLinje()
         End If
     End Sub
+
+    Private Sub FilesColPopup_GeneralJournalRecord()
+
+        Dim selectionIsViewable As Boolean = False
+        Dim selectionIsEditable As Boolean = False
+        selectionIsViewable = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.DentalRecord, Main.Permission.Administrate)
+        selectionIsEditable = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.AddFileHandling, Main.Permission.Administrate)
+
+        ' 32003 - Erstatningssak
+        ' 32004 - Egen rm.sak
+        Dim sbdApprovalDate As Date
+        Dim journalDate As Date
+        Dim journalDateDateOnly As Date
+        Dim journalDateNextDay As Date
+
+        ' Entries with code 32003 or 32004 keep the view right given by the DentalRecord
+        ' permission; other entries lose it below.
+        If CType(objJr.rs.Fields("Kode").Value <> 32003 And objJr.rs.Fields("Kode").Value <> 32004, Boolean) Then
+            If selectionIsViewable And Not objNet.Utg1 = 4 Then
+
+                sbdApprovalDate = DataKonv.IkkeNullDato(objJr.rs.Fields("SignDato").Value)
+                journalDate = DataKonv.IkkeNullDato(objJr.rs.Fields("Dato").Value)
+                ' Strips the time of day, e.g. 14.03 10:45 becomes 14.03 00:00, so an entry from
+                ' any earlier day counts as older than today.
+                journalDateDateOnly = Date.Parse(journalDate.ToShortDateString)
+                journalDateNextDay = DateAdd(DateInterval.Day, 1, journalDateDateOnly)
+
+                ' A signed entry or one from an earlier day may no longer have its files changed
+                ' through this menu.
+                If sbdApprovalDate <> Date.MinValue Or Date.Today > journalDateDateOnly Then
+                    selectionIsViewable = False
+                End If
+
+                If JOURNAL1.RolledBackRecord(objJr.rs.Fields("ID").Value) Then
+                    selectionIsViewable = False
+                End If
+            End If
+        End If
+
+        Dim fileItems As New List(Of Guid)
+
+        Dim lstParams As New List(Of SqlParameter)
+        Dim dbFactory As New DatabaseFactory
+        Try
+
+            If fileController.UsingStreamingAccess() Then
+                _sqlTransaction = Connection.StartTransactionIntegratedSecurity
+            Else
+                _sqlTransaction = Connection.StartTransaction
+            End If
+
+            ' Parse throws if ID is null, and the exception reaches the outer catch.
+            Dim journalid As Long
+            journalid = Long.Parse(objJr.rs.Fields("ID").Value.ToString)
+
+            If journalid > -1 Then
+                lstParams.Add(New SqlParameter("JournalId", journalid))
+                Try
+                    Dim ds As DataSet = dbFactory.ExecuteDataSet("SELECT * FROM FileItem INNER JOIN lnkDentalRecordFileItem ON FileGUID = FileItemGUID " & _
+                                                                 "WHERE lnkDentalRecordFileItem.Journal_ID = @JournalId order by FileTitle", _
+                                                                 _sqlTransaction, lstParams, Nothing, 30, CommandType.Text)
+
+                    For Each r As DataRow In ds.Tables("Table").Rows
+                        fileItems.Add(Guid.Parse(r.Item("FileItemGUID").ToString))
+                    Next
+                    _sqlTransaction.Commit()
+                Catch ex As Exception
+                    _sqlTransaction.Rollback()
+                    Throw ex
+                End Try
+            End If
+
+            ' Commit and Rollback leave a SqlTransaction's Connection as Nothing, so this check
+            ' detects that the first transaction was used and starts a fresh one for the file
+            ' controller; when journalid is -1 or less the first transaction is still open and is
+            ' passed on as is.
+            If _sqlTransaction.Connection Is Nothing Then
+                If fileController.UsingStreamingAccess() Then
+                    _sqlTransaction = Connection.StartTransactionIntegratedSecurity
+                Else
+                    _sqlTransaction = Connection.StartTransaction
+                End If
+            End If
+
+            ' The file controller works in this transaction: FileSaved inserts its links into it
+            ' and AllFilesSaved commits or rolls it back.
+            fileController.SetTransactionContext(_sqlTransaction)
+            fileController.FileCopyMode = FileCopyMode.WithRelationship
+            fileController.AllowFileDeletionWithoutTodaysCode = OpusGlobal.Instance.Permission.HasAccess(Main.Entity.DeleteFile, Main.Permission.Administrate)
+            mnuFileHandler = fileController.GetContextMenu(fileItems, selectionIsViewable, selectionIsEditable)
+            mnuFileHandler.Show(Me, PointToClient(New Point(System.Windows.Forms.Control.MousePosition.X, System.Windows.Forms.Control.MousePosition.Y)))
+
+            ' A null SBID is passed to the controller as -1.
+            If Not IsDBNull(objJr.rs.Fields("SBID").Value) Then
+                fileController.JournalSBID = CInt(objJr.rs.Fields("SBID").Value)
+            Else
+                fileController.JournalSBID = -1
+            End If
+
+            fileController.JournalDate = objJr.rs.Fields("Dato").Value
+
+
+        Catch ex As Exception
+            ' Any failure here is swallowed after the rollback, so no menu is shown and the user
+            ' gets no message.
+            _sqlTransaction.Rollback()
+        End Try
+
+        System.Windows.Forms.Application.DoEvents()
+
+    End Sub
+
+    Private Sub FilesColPopup()
+
+        FilesColPopup_GeneralJournalRecord()
+
+    End Sub
 End Class

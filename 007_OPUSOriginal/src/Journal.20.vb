@@ -382,4 +382,93 @@ Partial Public Class Journal
     Private Function IsMainInvoice(invoiceRow As DataRow) As Boolean
         Return CShort(invoiceRow("Type")) = DbInvoice.InvoiceType.MainInvoice
     End Function
+
+    Private Sub mnuSjukraApplicationItem_Click(sender As Object, e As System.EventArgs)
+        Dim journalIds = GetSelectedRowsApplication()
+        If journalIds.Count = 0 Then
+            UserMessage.ShowWarning(ProjectResources.Journal_MissingSelectedPlannedTreatment)
+            Return
+        End If
+
+        Dim clickedItem = DirectCast(sender, MenuItem)
+
+        Dim applicationType As BusinessLogic.Enums.SjukraApplicationType
+
+        ' Menu items are told apart by their Name, so renaming one in the designer changes its
+        ' type. Any other sender falls through to KäkkirugiBehandling.
+        If clickedItem.Name = "mnuSjukraApplication1" Then
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.KortTidTandVård
+
+        ElseIf clickedItem.Name = "mnuSjukraApplication2" Then
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.UtvidadVård
+
+        ElseIf clickedItem.Name = "mnuSjukraApplication3" Then
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.KäkOrtopedisk
+
+        ElseIf clickedItem.Name = "mnuSjukraApplication4" Then
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.PlastiskKirurgi
+        Else
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.KäkkirugiBehandling
+        End If
+
+        Dim applicationArgs As New OPUS.BusinessLogic.EventArg.OpenSjukraApplicationEventArgs()
+        applicationArgs.ApplicationType = applicationType
+        applicationArgs.ApplicationId = -1
+        applicationArgs.JournalIds = journalIds
+
+        OpenApplication(sender, applicationArgs)
+
+    End Sub
+
+    Private Sub mnuChangeBuyersReference_Click(sender As System.Object, e As System.EventArgs)
+
+        Dim optinController As New OPUS.BusinessLogic.Controllers.OptinController
+        Dim optinIsEnabledInBusiness = optinController.IsOptinEnabledInBELSAVEL(_opusGlobal.ActiveBusiness.ActorID())
+        ' If opt-in is not enabled for the business, the menu does nothing and shows no message.
+        If Not optinIsEnabledInBusiness Then
+            Return
+        End If
+        Dim invoiceID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)
+        ' Persons check the invoice reached through the connected payment and edit OrderReference.
+        ' All other actor types check the invoice itself and edit EHFReference.
+        If _opusGlobal.ActiveCustomer.ActorType = Opus.Data.Main.ActorType.Person Then
+            If IsConnectedInvoiceRowExported(invoiceID) Then
+                UserMessage.ShowInformation(ProjectResources.frmJournal_ConnectedInvoiceRowIsExported)
+                Return
+            End If
+        ElseIf IsInvoiceRowExported(invoiceID) Then
+
+            UserMessage.ShowInformation(ProjectResources.frmJournal_InvoiceRowIsExported)
+            Return
+        End If
+
+        ' Fetch reference value from database record for this journal row's linked invoice
+        Dim invoiceRow As New ADODB.Recordset
+        invoiceRow.Open("SELECT ID, OrderReference, EHFReference FROM Betaling WHERE ID = " & invoiceID, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+
+        If _opusGlobal.ActiveCustomer.ActorType = Opus.Data.Main.ActorType.Person Then
+            Dim currentReference = invoiceRow.Fields("OrderReference").Value.ToString()
+            Dim newReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeBuyersReference, ProjectResources.frmJournal_mnuChangeBuyersReference + ":", currentReference, Windows.Forms.HorizontalAlignment.Left)
+            ' An empty answer leaves the reference unchanged, so a reference cannot be cleared
+            ' here. The recordset is closed before returning.
+            If newReference = "" Then
+                invoiceRow.Close()
+                Return
+            End If
+            invoiceRow.Fields("OrderReference").Value = newReference
+
+        Else
+            Dim currentReference = invoiceRow.Fields("EHFReference").Value.ToString()
+            Dim newReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeBuyersReference, ProjectResources.frmJournal_mnuChangeBuyersReference + ":", currentReference, Windows.Forms.HorizontalAlignment.Left)
+            If newReference = "" Then
+                invoiceRow.Close()
+                Return
+            End If
+            invoiceRow.Fields("EHFReference").Value = newReference
+        End If
+
+        invoiceRow.Update()
+        invoiceRow.Close()
+
+    End Sub
 End Class

@@ -1,18 +1,10 @@
 Option Strict Off
 Option Explicit On
-' Left out: Journal's handlers written for the shared EVENTS list (issue 14) that wait, like the members they call,
-' in Journal.Gaps.vb/Journal.Forms.vb: InitNyJrLn (frmJrLinje's LoadForm/Lagre, 032's EArchiveFunctions and the rest its comment names; the windows it opens build since s7-b), VelgFraBase (DV.BeginInit; through IterateJournalRows, ProcessJournalRow: 062's Sykemelding, 023's cls_HELFO),
-' ShowRightClickMenu (Permission.ElderixDoChangeJournal), cmdStart_Action, ResizeXrayPanel, UpgradeSupport.CheckPassword, VisTenner, MotEpikrise_Click/OpenReceivedReferal
-' (frmMottaHenvisning), the remittance and dialogue members (RemittanceFormModesEnum, DialogueStatusEnum members),
-' and frm_rptJournal (stands nowhere).
-' Re-checked s6-e4 (UpgradeSupport.CheckPassword builds now): each handler waits for InitNyJrLn, VelgFraBase, RefreshAfterNewLine (VisTenner), MotEpikrise_Click, OpenReceivedReferal, the remittance/dialogue members, cmdStart_Action, ResizeXrayPanel, ShowRightClickMenu or frm_rptJournal.
-' Re-checked s7-S (frm_NAV0807 and frmSERequest build: the NAV0807 and pre-request handlers moved to Journal.Events.vb):
-' the rest wait for InitNyJrLn ('EArchiveFunctions' of 032), VelgFraBase and RefreshAfterNewLine (VisTenner), MotEpikrise_Click/
-' OpenReceivedReferal (frmMottaHenvisning), JournalM_Click (frm_rptJournal), cmdStart_Action ('RecordGroup' first), ResizeXrayPanel
-' (ShowImageList), ShowRightClickMenu (Permission.ElderixDoChangeJournal), ShowRemittanceHalsonet/ShowRemittanceResponse/CancelRemittance/
-' ShowElectronicDialogue (RemittanceFormModesEnum.CreateNewFromAuto, RemittanceResponseFormModesEnum.MultipleRemittancesResponse,
-' Enums.JournalSubtypeEnum, DialogueStatusEnum.ResponseIsSentInBolk), mnuPrintAll_Click (Norsk.NoPrintAll) or mnuPrintDKDFG_Click
-' (frmDKDiagnostic.PrintDiagnostic).
+' Left out: Journal's handlers written for the shared EVENTS list that wait, like the members they call, in Journal.Gaps.vb:
+' re-swept s8 (issue 37), the rest came into Journal.Events.vb. These wait for InitNyJrLn (issue 38's frmJrLinje members,
+' see Journal.Gaps.vb) directly or through RefreshAfterNewLine's callers, mnuPrintAll_Click for Norsk.NoPrintAll and
+' modFinsk.FiPrintAll (Norsk.26.Forms.vb, modFinsk.Forms.vb), mnuPrintDKDFG_Click for frmDKDiagnostic.PrintDiagnostic
+' (frmDKDiagnostic.Waiting.vb), mDeletePartInvoice for JOURNAL1.DeletePartialInvoice's chain (JOURNAL1.3.Gaps.vb).
 Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
@@ -43,16 +35,6 @@ Partial Public Class Journal
         End Select
     End Sub
 
-    ' From Journal.Events.vb; waits for: 'ShowRemittanceResponse' is not declared. It may be inaccessible due to its protection level.
-    Friend Sub mnuRemittanceResponse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceResponse.Click
-        ShowRemittanceResponse()
-    End Sub
-
-    ' From Journal.Events.vb; waits for: 'CancelRemittance' is not declared. It may be inaccessible due to its protection level.
-    Friend Sub mnuRemittanceCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceCancel.Click
-        CancelRemittance()
-    End Sub
-
     ' From Journal.Events.vb; waits for: 'mnuPrintAll_Click' is not declared. It may be inaccessible due to its protection level.
     Friend Sub mnuPrintAll_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Popup
         mnuPrintAll_Click(eventSender, eventArgs)
@@ -61,11 +43,6 @@ Partial Public Class Journal
     ' From Journal.Events.vb; waits for: 'mnuPrintDKDFG_Click' is not declared. It may be inaccessible due to its protection level.
     Friend Sub mnuPrintDKDFG_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Popup
         mnuPrintDKDFG_Click(eventSender, eventArgs)
-    End Sub
-
-    ' From Journal.Events.vb; waits for: 'ShowRemittanceHalsonet' is not declared. It may be inaccessible due to its protection level.
-    Friend Sub mnuRemittanceHalsonet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceHalsonet.Click
-        ShowRemittanceHalsonet()
     End Sub
 
     ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
@@ -131,7 +108,15 @@ Partial Public Class Journal
     ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
     ' A treatment chosen in the record graphics: {code, sub-value (caries grade), action}.
     Private Sub JournalStatus1_TreatmentSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.TreatmentSelected
-        InitNyJrLn(CShort(e(0)), 0, False, CShort(e(1)), Nothing, 0, 1, Nothing)
+        JournalStatus1_TreatmentSelected(sender, e, Nothing, 0, 1)
+    End Sub
+
+    ' The macro menu (macroMenu_Click) registers each treatment of a macro through the same handler with the treatment's
+    ' GUID, the flag InitNyJrLn clears when no tooth or surface is chosen, and the number of treatments.
+    Private Sub JournalStatus1_TreatmentSelected(ByVal sender As Object, ByVal e As Integer(), ByVal treatmentGUID As Guid, ByRef checkIfToothOrSurfaceSelectedForMacro As Object, ByVal numberOfTreatments As Integer)
+        Dim check As Byte = CByte(checkIfToothOrSurfaceSelectedForMacro)
+        InitNyJrLn(CShort(e(0)), 0, False, CShort(e(1)), treatmentGUID, check, numberOfTreatments, Nothing)
+        checkIfToothOrSurfaceSelectedForMacro = check
         RefreshAfterNewLine()
     End Sub
 

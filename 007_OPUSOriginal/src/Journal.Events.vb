@@ -714,4 +714,16 @@ Partial Public Class Journal
     Friend Sub mDeletePartInvoice_Popup(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Popup
         mDeletePartInvoice_Click(eventSender, eventArgs)
     End Sub
+
+    Friend Sub mnuRemittanceResponse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceResponse.Click
+        ShowRemittanceResponse()
+    End Sub
+
+    Friend Sub mnuRemittanceCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceCancel.Click
+        CancelRemittance()
+    End Sub
+
+    Friend Sub mnuRemittanceHalsonet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceHalsonet.Click
+        ShowRemittanceHalsonet()
+    End Sub
 End Class

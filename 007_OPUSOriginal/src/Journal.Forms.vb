@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-' Left out: Journal members moved unchanged out of their pieces; they wait for the forms/reports each names (left out or standing nowhere; issues 14, 15).
-' Re-checked s7-S after s7's forms came in (Start_Traume moved back to Journal.4.vb, frm_TraumeU/D build); each member's comment gives its current first error.
+' Left out: Journal members moved unchanged out of their pieces; they wait for what each comment names (re-swept s8: the
+' received referral and epicrisis windows through MotEpikrise_Click/OpenReceivedReferal, which call InitNyJrLn).
 Imports ADODB
 Imports ActiveReports
 Imports ActiveReports.Chart

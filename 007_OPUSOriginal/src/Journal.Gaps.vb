@@ -1,7 +1,13 @@
 Option Strict Off
 Option Explicit On
-' Left out: Journal members moved unchanged out of their pieces; each waits for what its comment names (standing nowhere or left out of its part).
-' Re-checked s7-S after s7's forms came in (mPerioReg_Click/_Popup and mnuNav0807_Click moved back to Journal.frm.3.vb and JournalProcedures.vb); each member's comment gives its current first error.
+' Left out: Journal members moved unchanged out of their pieces; each waits for what its comment names.
+' Re-swept s8 (issue 37; the rest came back into their pieces). Most wait for InitNyJrLn (the new journal line, below), which
+' waits for issue 38's part of frmJrLinje: its LoadForm and Lagre (frmJrLinje.Waiting.vb), the private Tn it sets, and
+' IsCombiSelectionSurfaceAndRoot, AddComboBoxToothItem, ExaminationFormType, PrintKelaSV3 (issue 38 writes them), then for
+' 032's EArchiveFunctions (left out of 032: another version's Finnish e-archive model of 050, about 40 members) and PrintPerio;
+' the others for 032 pieces left out (SubscriptionFunctions, frmSignaturePreview, PersonalServiceHelper, the e-prescription
+' helper), 022's eQulan proxy (Journal.EQulan.vb), the edition code UtgK, frmDeletePermanentReason and the STB contract row
+' CreateSeDentalCareContractSTBRecord(pid, type, aid), which stand nowhere.
 Imports ADODB
 Imports ActiveReports
 Imports ActiveReports.Chart
@@ -100,300 +106,6 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports log4net
 
 Partial Public Class Journal
-
-    ' From Journal.12.vb; waits for: 'ENUM_SSN_VALIDATION' is not declared. It may be inaccessible due to its protection level.
-    Private Sub ShowRemittanceHalsonet()
-        Dim obj As New OpenRemittanceEventArgs
-        obj.Mode = BusinessLogic.Enums.RemittanceFormModesEnum.CreateNewFromAuto
-        Dim opusInstance = OpusGlobal.Instance
-        Dim customer = opusInstance.ActiveCustomer
-        If BusinessLogic.Const.General.UseFM Then
-            Dim prescriptions = GetEPrescriptions()
-
-            ' The referral is not opened when the prescription check refuses. The cave text is
-            ' fetched only after the check passes.
-            If Not CanContinueWithRemittanceOrRemittanceResponse(prescriptions, EPrescriptionDraftTypeMessage.Remittance) Then Exit Sub
-
-            obj.FmCaveText = GetFmCaveText()
-        Else
-            Dim libraryHelper As Object = New Helper.SfmEpicrisisHelper()
-
-            ' If CheckLib fails, the referral is not opened at all. If the library is present but
-            ' SFM is unavailable, the referral still opens without cave and prescription texts.
-            If (libraryHelper.CheckLib()) Then
-                If (libraryHelper.IsSfmAvailable()) Then
-                    obj.FmCaveText = libraryHelper.GetCaveText()
-                    obj.SfmLibText = libraryHelper.GetPrescriptionText()
-                End If
-            Else
-                Exit Sub
-            End If
-        End If
-        Dim hasActiveTbaService As Boolean
-        ' The TBA service is looked up only when the business has an extranet e-mail. Otherwise
-        ' only an active enterprise allows a referral.
-        If (Not String.IsNullOrWhiteSpace(opusInstance.ActiveBusiness.EmailExtranet)) Then
-            hasActiveTbaService = New DataAccess.Main.TbaFetcher().HasActiveTbaServiceWithHerId(opusInstance.ActiveBusiness.ActorID)
-        End If
-        If (opusInstance.ActiveEnterprise.Active OrElse hasActiveTbaService) Then
-            Dim SSN_Validity As Short = General.Functions.ValidateNorwegianSSN(customer.DisplayedPersonalNo)
-            Dim validSSN As Boolean = False
-
-            ' Validation results 0 to 2 and a young D-number count as valid. Any other result is
-            ' accepted only when the patient row is flagged HasTestNumber.
-            If (SSN_Validity < 0 OrElse SSN_Validity > 2) AndAlso SSN_Validity <> ENUM_SSN_VALIDATION.ValidYoung_DNumber Then
-                validSSN = False
-            Else
-                validSSN = True
-            End If
-
-            If validSSN = False Then
-                If Convert.ToBoolean(customer.drActor("HasTestNumber")) Then
-                    validSSN = True
-                End If
-            End If
-
-            ' The number is validated through DisplayedPersonalNo, but PersonalNo must also be
-            ' non-empty and a birth date present.
-            If Not (String.IsNullOrEmpty(customer.PersonalNo)) And Not IsNothing(customer.BirthDate) And validSSN Then
-                MessageBroker.Instance().PostMessage(Me, obj, MessageQueues.Default)
-            Else
-                UserMessage.ShowWarning(LoadResString("frmJournalWarningMessageOpenRemittance"))
-            End If
-        Else
-            UserMessage.ShowWarning(LoadResString("frmJournalWarningMessageOpenRemittanceEnterprise"))
-        End If
-    End Sub
-
-    ' From Journal.12.vb; waits for: 'GetIdOfLastRemittanceReceived' is not a member of 'RemittanceResponseController'.
-    Private Sub ShowRemittanceResponse(Optional ByVal recordId As Integer = -1, Optional ByVal clinicId As Integer = -1)
-        Dim obj As New OpenRemittanceResponseEventArgs
-        obj.Mode = BusinessLogic.Enums.RemittanceResponseFormModesEnum.MultipleRemittancesResponse
-
-        If BusinessLogic.Const.General.UseFM Then
-            Dim prescriptions = GetEPrescriptions()
-
-            If Not CanContinueWithRemittanceOrRemittanceResponse(prescriptions, EPrescriptionDraftTypeMessage.RemittanceResponse) Then
-                Exit Sub
-            End If
-
-            obj.FmCaveText = GetFmCaveText()
-        Else
-            Dim libraryHelper As Object = New Helper.SfmEpicrisisHelper()
-
-            If Not libraryHelper.CheckLib() Then
-                Exit Sub
-            End If
-
-            If libraryHelper.IsSfmAvailable() Then
-                obj.FmCaveText = libraryHelper.GetCaveText()
-                obj.SfmLibText = libraryHelper.GetPrescriptionText()
-            End If
-        End If
-
-        ' With no record given, the last received referral reply for the active customer is used.
-        ' Item1 is the record ID and Item2 the clinic ID.
-        If recordId = -1 Then
-            Dim getlastremittanceresponseid = BusinessLogic.Facade.RemittanceResponse.GetIdOfLastRemittanceReceived(OpusGlobal.Instance().ActiveCustomer.ActorID)
-            recordId = getlastremittanceresponseid.Item1
-            clinicId = getlastremittanceresponseid.Item2
-        End If
-
-        ' The reply opens only if it belongs to the active business. A caller that passes recordId
-        ' must therefore also pass clinicId, because the default -1 fails this check.
-        If recordId > 0 And clinicId = OpusGlobal.Instance().ActiveBusiness.BLID Then
-            obj.Record_ID = recordId
-            MessageBroker.Instance().PostMessage(Me, obj, MessageQueues.Default)
-        Else
-            UserMessage.ShowInformation(ProjectResources.frmJournal_Info_NoRemittane)
-        End If
-    End Sub
-
-    ' From Journal.12.vb; waits for: 'GtalsaNixIdsOfUnrepliedRemittances' is not a member of 'RemittanceResponseController'.
-    ''' <summary>
-    ''' Sjekk om brukeren har flere ubesvarte henvisninger hvor svar skal sendes
-    ''' </summary>
-    Private Function IsMultipleUnrepliedRemittances() As Boolean
-        Dim result As Boolean = False
-        Dim unrepliedRemittances As List(Of Integer) = BusinessLogic.Facade.RemittanceResponse.GtalsaNixIdsOfUnrepliedRemittances(OpusGlobal.Instance.ActiveCustomer.ActorID)
-
-        ' The result is True only for two or more unreplied referrals. None or one gives False.
-        If unrepliedRemittances.Count > 1 Then
-            result = True
-        End If
-        Return result
-    End Function
-
-    ' From Journal.12.vb; waits for: 'JournalSubtypeEnum' is not a member of 'OPUS.BusinessLogic.Enums'.
-    Private Sub CancelRemittance()
-        Dim recordId As Integer
-        Dim subType As Integer
-
-        ' The ID and Kode come from the current record of objJr.rs, so the journal cursor must be
-        ' on the row being cancelled.
-        recordId = CType(objJr.rs.Fields("ID").Value, Integer)
-        subType = CType(objJr.rs.Fields("Kode").Value, Integer)
-
-        If subType = BusinessLogic.Enums.JournalSubtypeEnum.RemittanceRefferal Then
-            Dim currentRemittance As Remittance = BusinessLogic.Facade.Remittance.GetRemittanceByRecordID(recordId)
-
-            ' A patient-dentist referral cannot be cancelled once any incoming message in its
-            ' conversation is neither cancelled nor deleted by the patient.
-            ' RefToConversationGUID.Value requires such a referral to have a conversation GUID.
-            If currentRemittance.MessageRoutingType = BusinessLogic.Enums.MessageRoutingTypeEnum.Patient_Dentist Then
-                Dim remittances As IEnumerable(Of Remittance)
-                Dim ctrl = New BusinessLogic.Controllers.RemittanceController()
-
-                remittances = ctrl.GetRemittancesByConversationId(currentRemittance.RefToConversationGUID.Value)
-
-                For Each itm As Remittance In remittances
-                    If itm.MessageDirection = BusinessLogic.Enums.MessageDirectionEnum.Incoming AndAlso itm.RemittanceStatus <> BusinessLogic.Enums.RemittanceStatusEnum.Canceled AndAlso itm.RemittanceStatus <> BusinessLogic.Enums.RemittanceStatusEnum.DeletedByPatient Then
-                        UserMessage.ShowInformation(Me, ProjectResources.CancelReadRemittanceMessage)
-                        Return
-                    End If
-                Next
-            End If
-
-            Dim e As New OpenRemittanceEventArgs
-            e.Mode = BusinessLogic.Enums.RemittanceFormModesEnum.Cancel
-            e.ServType = BusinessLogic.Enums.RemittanceServiceTypeEnum.FromDB
-            e.RemittanceGuid = currentRemittance.MessageGUID
-            MessageBroker.Instance().PostMessage(Me, e)
-            Return
-        End If
-
-        ' Subtypes other than referral and referral reply are ignored without any message.
-        If subType = BusinessLogic.Enums.JournalSubtypeEnum.RemittaceResponse Then
-            Dim currentRemittanceResponse As RemittanceResponse = BusinessLogic.Facade.RemittanceResponse.GetRemittanceResponseByRecordID(recordId)
-            Dim e As New OpenRemittanceResponseEventArgs
-            e.Mode = BusinessLogic.Enums.RemittanceResponseFormModesEnum.Cancel
-            e.RemittanceResponse = currentRemittanceResponse
-
-            If currentRemittanceResponse.MessageRoutingType = BusinessLogic.Enums.MessageRoutingTypeEnum.Patient_Dentist Then
-                Dim ctrl = New BusinessLogic.Controllers.RemittanceResponseController(False)
-                Dim respons As IEnumerable(Of RemittanceResponse) = ctrl.GetRemittanceResponsesByConversationId(currentRemittanceResponse.RefToConversationGUID.Value)
-                For Each rr As RemittanceResponse In respons
-                    If rr.MessageDirection = BusinessLogic.Enums.MessageDirectionEnum.Incoming AndAlso rr.Status <> BusinessLogic.Enums.RemittanceResponseStatusEnum.Canceled AndAlso rr.Status <> BusinessLogic.Enums.RemittanceResponseStatusEnum.DeletedByPatient Then
-                        UserMessage.ShowInformation(Me, ProjectResources.CancelReadRemittanceMessage)
-                        Return
-                    End If
-                Next
-            End If
-            MessageBroker.Instance.PostMessage(Me, e, MessageQueues.Default)
-        End If
-    End Sub
-
-    ' From Journal.14.vb; waits for: Overload resolution failed because no 'New' is accessible.
-    Private Sub FilesColPopup_GeneralJournalRecord()
-
-        Dim selectionIsViewable As Boolean = False
-        Dim selectionIsEditable As Boolean = False
-        selectionIsViewable = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.DentalRecord, Main.Permission.Administrate)
-        selectionIsEditable = PermissionProvider.HasAccess(OpusGlobal.Instance.Permission, Main.Entity.AddFileHandling, Main.Permission.Administrate)
-
-        ' 32003 - Erstatningssak
-        ' 32004 - Egen rm.sak
-        Dim sbdApprovalDate As Date
-        Dim journalDate As Date
-        Dim journalDateDateOnly As Date
-        Dim journalDateNextDay As Date
-
-        ' Entries with code 32003 or 32004 keep the view right given by the DentalRecord
-        ' permission; other entries lose it below.
-        If CType(objJr.rs.Fields("Kode").Value <> 32003 And objJr.rs.Fields("Kode").Value <> 32004, Boolean) Then
-            If selectionIsViewable And Not objNet.Utg1 = 4 Then
-
-                sbdApprovalDate = DataKonv.IkkeNullDato(objJr.rs.Fields("SignDato").Value)
-                journalDate = DataKonv.IkkeNullDato(objJr.rs.Fields("Dato").Value)
-                ' Strips the time of day, e.g. 14.03 10:45 becomes 14.03 00:00, so an entry from
-                ' any earlier day counts as older than today.
-                journalDateDateOnly = Date.Parse(journalDate.ToShortDateString)
-                journalDateNextDay = DateAdd(DateInterval.Day, 1, journalDateDateOnly)
-
-                ' A signed entry or one from an earlier day may no longer have its files changed
-                ' through this menu.
-                If sbdApprovalDate <> Date.MinValue Or Date.Today > journalDateDateOnly Then
-                    selectionIsViewable = False
-                End If
-
-                If JOURNAL1.RolledBackRecord(objJr.rs.Fields("ID").Value) Then
-                    selectionIsViewable = False
-                End If
-            End If
-        End If
-
-        Dim fileItems As New List(Of Guid)
-
-        Dim lstParams As New List(Of SqlParameter)
-        Dim dbFactory As New DatabaseFactory
-        Try
-
-            If fileController.UsingStreamingAccess() Then
-                _sqlTransaction = Connection.StartTransactionIntegratedSecurity
-            Else
-                _sqlTransaction = Connection.StartTransaction
-            End If
-
-            ' Parse throws if ID is null, and the exception reaches the outer catch.
-            Dim journalid As Long
-            journalid = Long.Parse(objJr.rs.Fields("ID").Value.ToString)
-
-            If journalid > -1 Then
-                lstParams.Add(New SqlParameter("JournalId", journalid))
-                Try
-                    Dim ds As DataSet = dbFactory.ExecuteDataSet("SELECT * FROM FileItem INNER JOIN lnkDentalRecordFileItem ON FileGUID = FileItemGUID " & _
-                                                                 "WHERE lnkDentalRecordFileItem.Journal_ID = @JournalId order by FileTitle", _
-                                                                 _sqlTransaction, lstParams, Nothing, 30, CommandType.Text)
-
-                    For Each r As DataRow In ds.Tables("Table").Rows
-                        fileItems.Add(Guid.Parse(r.Item("FileItemGUID").ToString))
-                    Next
-                    _sqlTransaction.Commit()
-                Catch ex As Exception
-                    _sqlTransaction.Rollback()
-                    Throw ex
-                End Try
-            End If
-
-            ' Commit and Rollback leave a SqlTransaction's Connection as Nothing, so this check
-            ' detects that the first transaction was used and starts a fresh one for the file
-            ' controller; when journalid is -1 or less the first transaction is still open and is
-            ' passed on as is.
-            If _sqlTransaction.Connection Is Nothing Then
-                If fileController.UsingStreamingAccess() Then
-                    _sqlTransaction = Connection.StartTransactionIntegratedSecurity
-                Else
-                    _sqlTransaction = Connection.StartTransaction
-                End If
-            End If
-
-            ' The file controller works in this transaction: FileSaved inserts its links into it
-            ' and AllFilesSaved commits or rolls it back.
-            fileController.SetTransactionContext(_sqlTransaction)
-            fileController.FileCopyMode = FileCopyMode.WithRelationship
-            fileController.AllowFileDeletionWithoutTodaysCode = OpusGlobal.Instance.Permission.HasAccess(Main.Entity.DeleteFile, Main.Permission.Administrate)
-            mnuFileHandler = fileController.GetContextMenu(fileItems, selectionIsViewable, selectionIsEditable)
-            mnuFileHandler.Show(Me, PointToClient(New Point(System.Windows.Forms.Control.MousePosition.X, System.Windows.Forms.Control.MousePosition.Y)))
-
-            ' A null SBID is passed to the controller as -1.
-            If Not IsDBNull(objJr.rs.Fields("SBID").Value) Then
-                fileController.JournalSBID = CInt(objJr.rs.Fields("SBID").Value)
-            Else
-                fileController.JournalSBID = -1
-            End If
-
-            fileController.JournalDate = objJr.rs.Fields("Dato").Value
-
-
-        Catch ex As Exception
-            ' Any failure here is swallowed after the rollback, so no menu is shown and the user
-            ' gets no message.
-            _sqlTransaction.Rollback()
-        End Try
-
-        System.Windows.Forms.Application.DoEvents()
-
-    End Sub
 
     ' From Journal.16.vb; waits for: 'EArchiveFunctions' is not a member of 'OPUS.UI.Main'.
     Private Sub InitNyJrLn(ByVal HovedKode As Short, ByVal TilleggsKode As Short, ByVal arrSurfaceIndex() As Integer, Optional ByVal bVelgFraBase As Boolean = False, Optional ByVal CodeY As Short = 0, Optional ByVal TreatmentGUID As Guid = Nothing, Optional ByRef checkIfToothOrSurfaceSelectedForMacro As Byte = 0, _
@@ -1410,44 +1122,6 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From Journal.20.vb; waits for: 'Enums' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuSjukraApplicationItem_Click(sender As Object, e As System.EventArgs)
-        Dim journalIds = GetSelectedRowsApplication()
-        If journalIds.Count = 0 Then
-            UserMessage.ShowWarning(ProjectResources.Journal_MissingSelectedPlannedTreatment)
-            Return
-        End If
-
-        Dim clickedItem = DirectCast(sender, MenuItem)
-
-        Dim applicationType As BusinessLogic.Enums.SjukraApplicationType
-
-        ' Menu items are told apart by their Name, so renaming one in the designer changes its
-        ' type. Any other sender falls through to KäkkirugiBehandling.
-        If clickedItem.Name = "mnuSjukraApplication1" Then
-            applicationType = BusinessLogic.Enums.SjukraApplicationType.KortTidTandVård
-
-        ElseIf clickedItem.Name = "mnuSjukraApplication2" Then
-            applicationType = BusinessLogic.Enums.SjukraApplicationType.UtvidadVård
-
-        ElseIf clickedItem.Name = "mnuSjukraApplication3" Then
-            applicationType = BusinessLogic.Enums.SjukraApplicationType.KäkOrtopedisk
-
-        ElseIf clickedItem.Name = "mnuSjukraApplication4" Then
-            applicationType = BusinessLogic.Enums.SjukraApplicationType.PlastiskKirurgi
-        Else
-            applicationType = Enums.SjukraApplicationType.KäkkirugiBehandling
-        End If
-
-        Dim applicationArgs As New Rallavik.BusinessLogic.EventArg.OpenSjukraApplicationEventArgs()
-        applicationArgs.ApplicationType = applicationType
-        applicationArgs.ApplicationId = -1
-        applicationArgs.JournalIds = journalIds
-
-        OpenApplication(sender, applicationArgs)
-
-    End Sub
-
     ' From Journal.20.vb; waits for: Type 'UI.Main.frmSignaturePreview' is not defined.
     Private Sub mnuSignWithSignpad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
@@ -1472,59 +1146,6 @@ Partial Public Class Journal
 
         'Context menu shows customer selected in frmSignaturePreview if any
         VelgFraBase(True, False)
-
-    End Sub
-
-    ' From Journal.20.vb; waits for: Type 'Rallavik.BusinessLogic.Controllers.OptinController' is not defined.
-    Private Sub mnuChangeBuyersReference_Click(sender As System.Object, e As System.EventArgs)
-
-        Dim optinController As New Rallavik.BusinessLogic.Controllers.OptinController
-        Dim optinIsEnabledInBusiness = optinController.IsOptinEnabledInBELSAVEL(_opusGlobal.ActiveBusiness.ActorID())
-        ' If opt-in is not enabled for the business, the menu does nothing and shows no message.
-        If Not optinIsEnabledInBusiness Then
-            Return
-        End If
-        Dim invoiceID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)
-        ' Persons check the invoice reached through the connected payment and edit OrderReference.
-        ' All other actor types check the invoice itself and edit EHFReference.
-        If _opusGlobal.ActiveCustomer.ActorType = Opus.Data.Main.ActorType.Person Then
-            If IsConnectedInvoiceRowExported(invoiceID) Then
-                UserMessage.ShowInformation(ProjectResources.frmJournal_ConnectedInvoiceRowIsExported)
-                Return
-            End If
-        ElseIf IsInvoiceRowExported(invoiceID) Then
-
-            UserMessage.ShowInformation(ProjectResources.frmJournal_InvoiceRowIsExported)
-            Return
-        End If
-
-        ' Fetch reference value from database record for this journal row's linked invoice
-        Dim invoiceRow As New ADODB.Recordset
-        invoiceRow.Open("SELECT ID, OrderReference, EHFReference FROM Betaling WHERE ID = " & invoiceID, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
-
-        If _opusGlobal.ActiveCustomer.ActorType = Opus.Data.Main.ActorType.Person Then
-            Dim currentReference = invoiceRow.Fields("OrderReference").Value.ToString()
-            Dim newReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeBuyersReference, ProjectResources.frmJournal_mnuChangeBuyersReference + ":", currentReference, Windows.Forms.HorizontalAlignment.Left)
-            ' An empty answer leaves the reference unchanged, so a reference cannot be cleared
-            ' here. The recordset is closed before returning.
-            If newReference = "" Then
-                invoiceRow.Close()
-                Return
-            End If
-            invoiceRow.Fields("OrderReference").Value = newReference
-
-        Else
-            Dim currentReference = invoiceRow.Fields("EHFReference").Value.ToString()
-            Dim newReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeBuyersReference, ProjectResources.frmJournal_mnuChangeBuyersReference + ":", currentReference, Windows.Forms.HorizontalAlignment.Left)
-            If newReference = "" Then
-                invoiceRow.Close()
-                Return
-            End If
-            invoiceRow.Fields("EHFReference").Value = newReference
-        End If
-
-        invoiceRow.Update()
-        invoiceRow.Close()
 
     End Sub
 
@@ -1596,27 +1217,6 @@ Partial Public Class Journal
 		f.Show()
 	End Sub
 
-    ' From Journal.frm.3.vb; waits for: 'CreateImplantPrintout' is not a member of 'DynamicPrintouts'.
-	''' <summary>
-	''' This menu has no Popup handler, so only a click posts the request. The printout is opened by
-	''' whoever handles the OpenView queue, not by this form.
-	''' </summary>
-	Friend Sub mnuImplant_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuImplant.Click
-		Dim e As New OPUS.BusinessLogic.EventArg.OpenView.OpenDynamicPrintoutEventArgs
-		e.Printout = BusinessLogic.EventArg.OpenView.DynamicPrintouts.CreateImplantPrintout
-		BusinessLogic.Coordinators.MessageBroker.Instance.PostMessage(Me, e, BusinessLogic.Coordinators.MessageQueues.OpenView)
-	End Sub
-
-    ' From Journal.frm.3.vb; waits for: 'CreateNewAdverseReport' is not a member of 'DynamicPrintouts'.
-	''' <summary>
-	''' Same path as the implant printout. Only the requested printout differs.
-	''' </summary>
-	Friend Sub mnuAdverseReport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAdverseReport.Click
-		Dim e As New OPUS.BusinessLogic.EventArg.OpenView.OpenDynamicPrintoutEventArgs
-		e.Printout = BusinessLogic.EventArg.OpenView.DynamicPrintouts.CreateNewAdverseReport
-		BusinessLogic.Coordinators.MessageBroker.Instance.PostMessage(Me, e, BusinessLogic.Coordinators.MessageQueues.OpenView)
-	End Sub
-
     ' From JournalProcedures.vb; waits for: Too many arguments to 'Private Sub CreateSeDentalCareContractSTBRecord(sender As Object, e As EventArgs)'.
     ''' <summary>
     ''' Finds the journal row whose ID is in the clicked menu item's Tag and creates a dental care
@@ -1659,94 +1259,6 @@ Partial Public Class Journal
 
     End Sub
 
-    ' From RALLAVIK/Original/Journal.2.vb; waits for: 'LockType' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mLockLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            Dim LineID As Integer
-            LineID = mnuJournalHidden.Tag
-            LockUnlockLine(LockType.Lock, LineID)
-        Catch ex As Exception
-            UserMessage.ShowError(ex.ToString)
-
-        End Try
-    End Sub
-
-    ' From RALLAVIK/Original/Journal.2.vb; waits for: 'LockType' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mUnLockLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            Dim LineID As Integer
-            LineID = mnuJournalHidden.Tag
-            LockUnlockLine(LockType.Unlock, LineID)
-        Catch ex As Exception
-            UserMessage.ShowError(ex.ToString)
-
-        End Try
-    End Sub
-
-    ' From RALLAVIK/Original/Journal.2.vb; waits for: 'LockType' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mLineDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            If InputBox(GetTextForDeleteJournalRowClick(False)) = (Val(objJr.rs.Fields("ID").Value) * 3 * DateValue(Today).ToOADate) Then
-                LockUnlockLine(LockType.Delete, objJr.rs.Fields("ID").Value)
-            End If
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    ' From RALLAVIK/Original/Journal.2.vb; waits for: 'LockType' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mLineDeletePerm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Try
-            If InputBox(GetTextForDeleteJournalRowClick(True)) = (Val(objJr.rs.Fields("ID").Value) * 3 * DateValue(Today).ToOADate) Then
-                LockUnlockLine(LockType.PermDelete, objJr.rs.Fields("ID").Value)
-            End If
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    ' From RALLAVIK/Original/Journal.2.vb; waits for: Type 'SurfaceCollection2' is not defined.
-    Private Sub macroMenu_Click(ByVal treatmentData As List(Of MacroTreatmentData))
-
-        diagnoseCheckedForMacro = False
-        Dim tempMarkedSurfaces As SurfaceCollection2 = New SurfaceCollection2
-        For i = 0 To JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Count - 1
-            Dim surf As ToothSurface = JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection(i)
-            tempMarkedSurfaces.Add(DirectCast(surf.Clone, ToothSurface))
-        Next
-
-        Dim cnt As Object = 1
-        For Each treatment In treatmentData
-            If Tannivå(CShort(treatment.TreatmentCodeID)) > 1 Then
-                JournalStatus1_TreatmentSelected(Me, _macroCodes, treatment.Treatment_GUID, cnt, 1)
-                If cnt = 0 Then
-                    UserMessage.ShowWarning(LoadResString(320))
-                    Exit Sub
-                End If
-            End If
-        Next treatment
-
-        For Each treatment In treatmentData
-            _macroCodes(0) = treatment.TreatmentCodeID
-            MarkRootOrSurface(treatment.TreatmentCodeID)
-            JournalStatus1_TreatmentSelected(Me, _macroCodes, treatment.Treatment_GUID, CByte(0), treatment.TreatmentNumber)
-            JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Clear() 'Note: This removes all surfaces
-            For i2 = 0 To tempMarkedSurfaces.Count - 1
-                Dim surf As ToothSurface = tempMarkedSurfaces(i2)
-                JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Add(DirectCast(surf.Clone, ToothSurface))
-            Next
-        Next treatment
-
-        ResettFlater(False)
-        GLBLong = 0
-        OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
-    End Sub
-
-    ' From Journal.14.vb; waits for: 'FilesColPopup_GeneralJournalRecord' is not declared. It may be inaccessible due to its protection level.
-    Private Sub FilesColPopup()
-
-        FilesColPopup_GeneralJournalRecord()
-
-    End Sub
-
     ' From Journal.16.vb; waits for: Too many arguments to 'Private Sub InitNyJrLn(HovedKode As Short, TilleggsKode As Short,
     ''' <summary>
     ''' Builds a journal line for the marked teeth and surfaces and code HovedKode. It validates the
@@ -1761,35 +1273,6 @@ Partial Public Class Journal
                      Optional ByVal refDate As Date? = Nothing)
         Dim arrSurfaceIndex(88) As Integer
         InitNyJrLn(HovedKode, TilleggsKode, arrSurfaceIndex, bVelgFraBase, CodeY, TreatmentGUID, checkIfToothOrSurfaceSelectedForMacro, NumberOfTreatments, refDate)
-    End Sub
-
-    ' From Journal.17.vb; waits for: 'macroMenu_Click' is not declared. It may be inaccessible due to its protection level.
-    Friend Sub TreatmentMakroSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.TreatmentMakroSelected
-        ' e(2) carries the display mode and e(0) the treatment group. Macros are offered only in
-        ' Maintenance or Planning mode.
-        If InCorrectDisplayModeForMacro(CType(e(2), DisplayMode)) = False Then
-            Return
-        End If
-
-        Dim macroController As MacroController = New MacroController
-        ' The codes are kept in a field so they are still available after this handler returns.
-        _macroCodes = e
-
-        Dim macroId As String = OpusGlobal.Instance().Setting.GetSetting(8001, CInt(TreatmentListTypeEnum.Present)).ToString()
-        Dim guidMacroID As Guid = Guid.Empty
-        ' A missing or unparseable setting leaves Guid.Empty, which is handled as "no treatment
-        ' list selected".
-        Guid.TryParse(macroId, guidMacroID)
-
-        If guidMacroID = Guid.Empty Then
-            UserMessage.ShowWarning(BusinessLogic.Properties.Resources.MacroController_NoTreatmentListSelected)
-            Return
-        End If
-
-        ctxMacro = macroController.GetContextMenu(guidMacroID, CType(_macroCodes(0), BusinessLogic.Enums.TreatmentGroupEnum), AddressOf macroMenu_Click)
-        ' The menu opens at the cursor, converted from screen to form coordinates.
-        ctxMacro.Show(Me, PointToClient(New Drawing.Point(Windows.Forms.Control.MousePosition.X, Windows.Forms.Control.MousePosition.Y)))
-
     End Sub
 
     ' From Journal.frm.3.vb; waits for: 'mnuShowXML_Click' is not declared. It may be inaccessible due to its protection level.
@@ -2399,6 +1882,72 @@ Partial Public Class Journal
             End Select
         Catch ex As Exception
         End Try
+    End Sub
+
+    ' From RALLAVIK/Original/Journal.2.vb; waits for: 'JournalStatus1_TreatmentSelected' is not declared. It may be inaccessible due to its protection level.
+    Private Sub macroMenu_Click(ByVal treatmentData As List(Of MacroTreatmentData))
+
+        diagnoseCheckedForMacro = False
+        Dim tempMarkedSurfaces As SurfaceCollection2 = New SurfaceCollection2
+        For i = 0 To JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Count - 1
+            Dim surf As ToothSurface = JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection(i)
+            tempMarkedSurfaces.Add(DirectCast(surf.Clone, ToothSurface))
+        Next
+
+        Dim cnt As Object = 1
+        For Each treatment In treatmentData
+            If Tannivå(CShort(treatment.TreatmentCodeID)) > 1 Then
+                JournalStatus1_TreatmentSelected(Me, _macroCodes, treatment.Treatment_GUID, cnt, 1)
+                If cnt = 0 Then
+                    UserMessage.ShowWarning(LoadResString(320))
+                    Exit Sub
+                End If
+            End If
+        Next treatment
+
+        For Each treatment In treatmentData
+            _macroCodes(0) = treatment.TreatmentCodeID
+            MarkRootOrSurface(treatment.TreatmentCodeID)
+            JournalStatus1_TreatmentSelected(Me, _macroCodes, treatment.Treatment_GUID, CByte(0), treatment.TreatmentNumber)
+            JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Clear() 'Note: This removes all surfaces
+            For i2 = 0 To tempMarkedSurfaces.Count - 1
+                Dim surf As ToothSurface = tempMarkedSurfaces(i2)
+                JournalStatus1.RecordGraphics.RecordGraphicsUI.MarkedCollection.Add(DirectCast(surf.Clone, ToothSurface))
+            Next
+        Next treatment
+
+        ResettFlater(False)
+        GLBLong = 0
+        OpusGlobal.Instance.DoRefreshDentalForms(Nothing, False, False)
+    End Sub
+
+    ' From Journal.17.vb; waits for: 'macroMenu_Click' is not declared. It may be inaccessible due to its protection level.
+    Friend Sub TreatmentMakroSelected(ByVal sender As Object, ByVal e As Integer()) Handles JournalStatus1.TreatmentMakroSelected
+        ' e(2) carries the display mode and e(0) the treatment group. Macros are offered only in
+        ' Maintenance or Planning mode.
+        If InCorrectDisplayModeForMacro(CType(e(2), DisplayMode)) = False Then
+            Return
+        End If
+
+        Dim macroController As MacroController = New MacroController
+        ' The codes are kept in a field so they are still available after this handler returns.
+        _macroCodes = e
+
+        Dim macroId As String = OpusGlobal.Instance().Setting.GetSetting(8001, CInt(TreatmentListTypeEnum.Present)).ToString()
+        Dim guidMacroID As Guid = Guid.Empty
+        ' A missing or unparseable setting leaves Guid.Empty, which is handled as "no treatment
+        ' list selected".
+        Guid.TryParse(macroId, guidMacroID)
+
+        If guidMacroID = Guid.Empty Then
+            UserMessage.ShowWarning(BusinessLogic.Properties.Resources.MacroController_NoTreatmentListSelected)
+            Return
+        End If
+
+        ctxMacro = macroController.GetContextMenu(guidMacroID, CType(_macroCodes(0), BusinessLogic.Enums.TreatmentGroupEnum), AddressOf macroMenu_Click)
+        ' The menu opens at the cursor, converted from screen to form coordinates.
+        ctxMacro.Show(Me, PointToClient(New Drawing.Point(Windows.Forms.Control.MousePosition.X, Windows.Forms.Control.MousePosition.Y)))
+
     End Sub
 
     ' From Journal.frm.3.vb; waits for: 'MotHenvisning_Click' is not declared. It may be inaccessible due to its protection level.

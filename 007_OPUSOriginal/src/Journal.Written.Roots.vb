@@ -22,6 +22,25 @@ Partial Public Class Journal
     End Enum
 
     ''' <summary>
+    ''' What LockUnlockLine does with a row (the row menu's lock, unlock, delete and permanent delete items); frm_LockLine
+    ''' does it.
+    ''' </summary>
+    Friend Enum LockType
+        Lock = frm_LockLine.LockType.Lock
+        Unlock = frm_LockLine.LockType.Unlock
+        Delete = frm_LockLine.LockType.Delete
+        PermDelete = frm_LockLine.LockType.PermDelete
+    End Enum
+
+    ''' <summary>
+    ''' The results of 022's General.Functions.ValidateNorwegianSSN the remittance checks name: a D-number (9, a valid
+    ''' date once the day's 40 is taken off).
+    ''' </summary>
+    Friend Enum ENUM_SSN_VALIDATION As Short
+        ValidYoung_DNumber = 9
+    End Enum
+
+    ''' <summary>
     ''' The setting group of the journal's record settings (070's group 5000, as FKassen reads it).
     ''' </summary>
     Friend Enum RecordGroup

@@ -410,5 +410,24 @@ Partial Public Class Journal
         End Try
 
     End Sub
+
+	''' <summary>
+	''' This menu has no Popup handler, so only a click posts the request. The printout is opened by
+	''' whoever handles the OpenView queue, not by this form.
+	''' </summary>
+	Friend Sub mnuImplant_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuImplant.Click
+		Dim e As New OPUS.BusinessLogic.EventArg.OpenView.OpenDynamicPrintoutEventArgs
+		e.Printout = BusinessLogic.EventArg.OpenView.DynamicPrintouts.CreateImplantPrintout
+		BusinessLogic.Coordinators.MessageBroker.Instance.PostMessage(Me, e, BusinessLogic.Coordinators.MessageQueues.OpenView)
+	End Sub
+
+	''' <summary>
+	''' Same path as the implant printout. Only the requested printout differs.
+	''' </summary>
+	Friend Sub mnuAdverseReport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAdverseReport.Click
+		Dim e As New OPUS.BusinessLogic.EventArg.OpenView.OpenDynamicPrintoutEventArgs
+		e.Printout = BusinessLogic.EventArg.OpenView.DynamicPrintouts.CreateNewAdverseReport
+		BusinessLogic.Coordinators.MessageBroker.Instance.PostMessage(Me, e, BusinessLogic.Coordinators.MessageQueues.OpenView)
+	End Sub
 End Class
 #End If

@@ -9,7 +9,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports Infragistics.Win
 Imports RALLAVIK.UI
-Imports RALLAVIK.UI.Components
+Imports OPUS.UI.Components
 Imports RALLAVIK.UI.General
 Imports RALLAVIK.BusinessLogic
 Imports OPUS.BusinessLogic.Structs
@@ -323,6 +323,109 @@ Partial Public Class Journal
         JusterHori()
 
         VelgFraBase(True, False)
+    End Sub
+
+    Private Sub LockUnlockLine(ByVal Lock As LockType, ByVal journalID As Long)
+        '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+        'alle linjer kan låses, men kun de som har TvrID=0
+        '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+        Select Case Lock
+            Case LockType.Lock, LockType.Delete, LockType.PermDelete
+                If ((BNum(objJr.rs.Fields("TVRID").Value) = 0) And (objJr.rs.Fields("Fakturert").Value = False)) Then
+                    UserMessage.ShowInformation(ProjectResources.Journal_CannotBeLocked)
+                    Exit Sub
+                ElseIf ((BNum(objJr.rs.Fields("TVRID").Value) > 0) And (objJr.rs.Fields("Fakturert").Value = False)) Then
+                    UserMessage.ShowInformation(ProjectResources.Journal_CannotLockLine_IsPartOfUnpaidInvoice)
+                    Exit Sub
+                ElseIf ((BNum(objJr.rs.Fields("TVRID").Value) > 0) And (objJr.rs.Fields("Fakturert").Value = True)) Then
+                    '''''''''''''''''''''''''''''''''''''''''''''
+                    ' Sjekk om avkortingslinje tilhører en usendt trygdeoppgjørsavregning
+                    ' I såfall gis en advarsel av typen: "Linjen kan ikke låses. Den er en del av en fakturert men usendt stønadskvittering"
+                    ' Denne sjekk er ikke tilstrekkelig for 100% dekning av saken da det i prinsippet kan være flere stønadskvitteringer som er usendt.
+                    ''''''''''''''''''''''''''''''''''''''''''''''
+                    Dim objRs As New Recordset
+                    objRs.Open("Select * From Journal Where TVRID=" & BNum(objJr.rs.Fields("TVRID").Value) _
+                             & " AND (Kode=32000 or Kode=32001) AND PID=" & FinnTVRPID(-32000), AdoCon, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                    If objRs.EOF = False Then
+                        If BNum(objRs.Fields("FaktID").Value) = 0 Then
+                            UserMessage.ShowInformation(ProjectResources.Journal_CannotLockLine_IsPartOfUnsentInsuranceClaim)
+                            Exit Sub
+                        End If
+                    End If
+                End If
+        End Select
+
+        '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+        'alle linjer kan låses, men kun de som har TvrID=0
+        '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+        Select Case Lock
+            Case LockType.Lock
+                If UserMessage.ShowQuestion(ProjectResources.LockJournalRowConfirmation) = DialogResult.Yes Then
+                    Dim frm As New frm_LockLine(GLBPID, objJr.rs.Fields("ID").Value, frm_LockLine.LockType.Lock)
+                    frm.ShowDialog()
+                    VelgFraBase(True, False)
+                End If
+            Case LockType.Delete
+                If UserMessage.ShowQuestion(ProjectResources.DeleteJournalRowConfirmation) = DialogResult.Yes Then
+                    Dim frm As New frm_LockLine(GLBPID, objJr.rs.Fields("ID").Value, frm_LockLine.LockType.Delete)
+                    frm.ShowDialog()
+                    VelgFraBase(True, False)
+                End If
+
+            Case LockType.PermDelete
+                If UserMessage.ShowQuestion(ProjectResources.DeleteJournalRowPermanentlyConfirmation) = DialogResult.Yes Then
+                    Dim frm As New frm_LockLine(GLBPID, objJr.rs.Fields("ID").Value, frm_LockLine.LockType.PermDelete)
+                    frm.ShowDialog()
+                    VelgFraBase(True, False)
+                End If
+
+            Case LockType.Unlock
+                If UserMessage.ShowQuestion(ProjectResources.UnlockJournalRowConfirmation) = DialogResult.Yes Then
+                    Dim frm As New frm_LockLine(GLBPID, objJr.rs.Fields("ID").Value, frm_LockLine.LockType.Unlock)
+                    frm.ShowDialog()
+                    VelgFraBase(True, False)
+                End If
+        End Select
+    End Sub
+
+    Private Sub mLockLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            Dim LineID As Integer
+            LineID = mnuJournalHidden.Tag
+            LockUnlockLine(LockType.Lock, LineID)
+        Catch ex As Exception
+            UserMessage.ShowError(ex.ToString)
+
+        End Try
+    End Sub
+
+    Private Sub mUnLockLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            Dim LineID As Integer
+            LineID = mnuJournalHidden.Tag
+            LockUnlockLine(LockType.Unlock, LineID)
+        Catch ex As Exception
+            UserMessage.ShowError(ex.ToString)
+
+        End Try
+    End Sub
+
+    Private Sub mLineDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            If InputBox(GetTextForDeleteJournalRowClick(False)) = (Val(objJr.rs.Fields("ID").Value) * 3 * DateValue(Today).ToOADate) Then
+                LockUnlockLine(LockType.Delete, objJr.rs.Fields("ID").Value)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub mLineDeletePerm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            If InputBox(GetTextForDeleteJournalRowClick(True)) = (Val(objJr.rs.Fields("ID").Value) * 3 * DateValue(Today).ToOADate) Then
+                LockUnlockLine(LockType.PermDelete, objJr.rs.Fields("ID").Value)
+            End If
+        Catch ex As Exception
+        End Try
     End Sub
 End Class
 

@@ -53,5 +53,54 @@ namespace OPUS.BusinessLogic.Controllers
         {
             return new KITHDataMappingHelper().GetEmployeeIDFromXml(xml, ServType.ServProvider);
         }
+
+        // 007's Journal (s8): the referral the patient last received (a received KITH remittance in the message central,
+        // as RemittanceController.GetRemittanceByCustomerID reads it): its journal record and clinic (Business_ID);
+        // (0, 0) when none.
+        public System.Tuple<int, int> GetIdOfLastRemittanceReceived(int customerID)
+        {
+            var parameters = new System.Collections.Generic.List<System.Data.SqlClient.SqlParameter> { new System.Data.SqlClient.SqlParameter("@Customer_ID", customerID) };
+            System.Data.DataTable t = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(
+                "SELECT TOP 1 Record_ID, Business_ID FROM MessageCentral WHERE MessageType = 'REMITTANCE_KITH' AND MessageStatus = 'RECEIVED' AND Customer_ID = @Customer_ID ORDER BY MessageDate DESC",
+                null, parameters).Tables[0];
+            if (t.Rows.Count == 0) return System.Tuple.Create(0, 0);
+            return System.Tuple.Create(ToInt(t.Rows[0]["Record_ID"]), ToInt(t.Rows[0]["Business_ID"]));
+        }
+
+        // 007's Journal (s8): the journal records of the patient's received referrals still waiting for their reply
+        // (neither answered, completed nor cancelled).
+        public System.Collections.Generic.List<int> GtalsaNixIdsOfUnrepliedRemittances(int customerID)
+        {
+            var parameters = new System.Collections.Generic.List<System.Data.SqlClient.SqlParameter> { new System.Data.SqlClient.SqlParameter("@Customer_ID", customerID) };
+            System.Data.DataTable t = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(
+                "SELECT Record_ID FROM MessageCentral WHERE MessageType = 'REMITTANCE_KITH' AND MessageStatus = 'RECEIVED' AND Customer_ID = @Customer_ID " +
+                "AND (RemittanceStatus IS NULL OR RemittanceStatus NOT IN ('REMITTANCE_RESPONSE_RECEIVED', 'TREATMENT_COMPLETE', 'CANCELLED'))",
+                null, parameters).Tables[0];
+            var ids = new System.Collections.Generic.List<int>();
+            foreach (System.Data.DataRow row in t.Rows) ids.Add(ToInt(row["Record_ID"]));
+            return ids;
+        }
+
+        // 007's Journal (s8): the reply of a journal record, and the replies of a conversation (as RemittanceController
+        // reads the referrals).
+        public Entities.RemittanceResponse GetRemittanceResponseByRecordID(int recordID)
+        {
+            var parameters = new System.Collections.Generic.List<System.Data.SqlClient.SqlParameter> { new System.Data.SqlClient.SqlParameter("@Record_ID", recordID) };
+            var ds = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet("SELECT * FROM MessageCentral WHERE Record_ID = @Record_ID", null, parameters);
+            return System.Linq.Enumerable.FirstOrDefault(new Adapters.RemittanceResponseAdapter().ToBusiness(ds));
+        }
+
+        public System.Collections.Generic.IEnumerable<Entities.RemittanceResponse> GetRemittanceResponsesByConversationId(System.Guid conversationId)
+        {
+            var parameters = new System.Collections.Generic.List<System.Data.SqlClient.SqlParameter> { new System.Data.SqlClient.SqlParameter("@conversationId", conversationId) };
+            var ds = OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteDataSet(
+                "SELECT * FROM MessageCentral WHERE RefToConversationGUID = @conversationId AND MessageType IN ('REMITTANCE_RESPONSE', 'RemittanceResponse_KI')", null, parameters);
+            return new Adapters.RemittanceResponseAdapter().ToBusiness(ds);
+        }
+
+        private static int ToInt(object value)
+        {
+            return value == System.DBNull.Value ? 0 : System.Convert.ToInt32(value);
+        }
     }
 }

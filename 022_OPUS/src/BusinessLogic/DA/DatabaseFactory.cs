@@ -8,7 +8,8 @@ using System.Data.SqlClient;
 
 namespace OPUS.BusinessLogic.DA
 {
-    public static class DatabaseFactory
+    // Not static: 007 Journal (FilesColPopup_GeneralJournalRecord) makes one and calls its members on it.
+    public sealed class DatabaseFactory
     {
         public static DataSet ExecuteDataSet(string commandText, SqlTransaction transaction = null, IEnumerable<SqlParameter> parameters = null,
             string connectionString = null, int timeout = 30, CommandType commandType = CommandType.Text)

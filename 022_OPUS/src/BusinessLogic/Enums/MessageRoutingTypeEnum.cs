@@ -10,6 +10,8 @@ namespace OPUS.BusinessLogic
         // other names of the same routings (006 DialogueUIController, of another version): DialogueController.SendDialogue sends
         // EXTERNAL to Galbemex and delivers INTERNAL in this database
         GalbemexLink = EXTERNAL,
-        Local = INTERNAL
+        Local = INTERNAL,
+        // 007's Journal (s8): a referral between the patient and the dentist; no SQL gives it a value: the next free one.
+        Patient_Dentist = 4
     }
 }

@@ -7,6 +7,9 @@ namespace OPUS.BusinessLogic.EventArg.OpenView
     public enum DynamicPrintouts
     {
         IMPLANT_REPORT_FIN = 1,
-        ADVERSE_REPORT_NO = 2
+        ADVERSE_REPORT_NO = 2,
+        // 007's Journal (s8) asks for the implant report and the new adverse report under these names.
+        CreateImplantPrintout = IMPLANT_REPORT_FIN,
+        CreateNewAdverseReport = ADVERSE_REPORT_NO
     }
 }
