@@ -308,4 +308,112 @@ Partial Public Class Journal
     Private Sub mnuNewDeviation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         NewDeviation()
     End Sub
+
+    Private Function eQulanLogin(ByRef eQulanService As OPUS.BusinessLogic.ServiceEQulan.eQulanOpusPortTypeClient) As String
+        Dim username As String = OpusGlobal.Instance.ActiveUser.UserName
+        Dim personalIdentityNumber As String = OpusGlobal.Instance.ActiveUser.PersonalIdentityNumber
+        ' "0" means no session. The same value comes back when the user has no personal identity
+        ' number, so callers need only test for "0".
+        Dim sessionId As String = "0"
+
+        If personalIdentityNumber <> "" Then
+            sessionId = eQulanService.Login(username, personalIdentityNumber)
+            ' The service returns "0" when login fails.
+            If sessionId = "0" Then
+                ' The message shows both the user name and the identity number that were sent.
+                UserMessage.ShowInformation(String.Format(ProjectResources.eQulanErrorLogin, username, personalIdentityNumber))
+            End If
+        Else
+            UserMessage.ShowInformation(ProjectResources.eQulanErrorLogin1)
+        End If
+
+        Return sessionId
+    End Function
+
+    Private Sub mnuEQulanOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            Dim eQulanService As New BusinessLogic.ServiceEQulan.eQulanOpusPortTypeClient()
+            Dim sessionId As Object = eQulanLogin(eQulanService)
+
+            If Not sessionId = "0" Then
+                Dim urlResult As BusinessLogic.ServiceEQulan.eQulanOpus_Url = eQulanService.SSOUrl(sessionId)
+                If urlResult.success Then
+                    ' The version check runs after the URL was fetched. The embedded browser
+                    ' window is opened only on IE 10 or later, with emulation set first.
+                    If OpusGlobal.Instance.GetInstalledIEVersion.Major < 10 Then
+                        UserMessage.ShowError(ProjectResources.Equlan_Error_Must_Install_IE_Browser_V10_Or_Higher)
+                        Return
+                    End If
+                    OpusGlobal.Instance.ManageIEBrowserEmulation()
+                    BusinessLogic.Facade.ExternalServices.CreateBrowserWindow(urlResult.url, "eQulan", 1200, 800)
+
+                Else
+                    UserMessage.ShowError(urlResult.error_message)
+                End If
+            End If
+        Catch ex As Exception
+            UserMessage.ShowError("eQulan error: " & ex.Message)
+        End Try
+    End Sub
+
+    Private Sub mnuEqulanPatient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Try
+            Dim eQulanService As New BusinessLogic.ServiceEQulan.eQulanOpusPortTypeClient()
+            Dim sessionId As Object = eQulanLogin(eQulanService)
+
+            If Not sessionId = "0" Then
+                Dim urlResult As BusinessLogic.ServiceEQulan.eQulanOpus_Url = eQulanService.DeviationUrl(sessionId)
+                If urlResult.success Then
+                    If OpusGlobal.Instance.GetInstalledIEVersion.Major < 10 Then
+                        UserMessage.ShowError(ProjectResources.Equlan_Error_Must_Install_IE_Browser_V10_Or_Higher)
+                        Return
+                    End If
+                    OpusGlobal.Instance.ManageIEBrowserEmulation()
+                    BusinessLogic.Facade.ExternalServices.CreateBrowserWindow(urlResult.url, "eQulan", 1200, 800)
+
+                    Dim deviationData As BusinessLogic.ServiceEQulan.eQulanOpus_Deviation
+                    deviationData = eQulanService.DeviationData(sessionId)
+
+                    ' The highest RefTBID among Kode 22650 rows is the newest incident already
+                    ' recorded. It is taken over every patient's rows, because the query has no
+                    ' PID filter.
+                    Dim oldJournalID As Integer = DatabaseFactory.ExecuteScalar("SELECT ISNULL(MAX(RefTBID),0) FROM Journal WHERE Kode = " & 22650, Nothing, Nothing)
+
+                    ' A row is added only for an incident number above every stored one. If the
+                    ' highest stored is 41, incident 42 adds a row, while 41 or lower adds
+                    ' nothing, so reopening the menu does not duplicate the entry.
+                    If deviationData.id > oldJournalID Then
+
+                        Dim rsDB As New ADODB.Recordset
+                        ' The 0=1 filter opens an empty, updatable recordset that carries the
+                        ' Journal columns, so AddNew can build one row.
+                        rsDB.Open("SELECT TOP 1 * FROM Journal WHERE 0=1", AdoCon, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, -1)
+                        rsDB.AddNew()
+                        rsDB.Fields("Tekst").Value = "Avvikelse registrerad i eQulan. Ärendenummer: " & deviationData.id
+                        rsDB.Fields("BID").Value = pubWID
+                        rsDB.Fields("RID").Value = pubCID
+                        rsDB.Fields("PID").Value = GLBPID
+                        rsDB.Fields("Dato").Value = Now
+                        ' This Kode must stay equal to the one in the MAX query above, or the
+                        ' duplicate check stops seeing these rows.
+                        rsDB.Fields("Kode").Value = CShort(22650)
+                        rsDB.Fields("RefTBID").Value = deviationData.id
+                        rsDB.Fields("Hon").Value = 0
+                        rsDB.Fields("Status").Value = "U"
+                        rsDB.Fields("User_ID").Value = OpusGlobal.Instance.ActiveUser.UserID
+                        rsDB.Fields("Fakturert").Value = 1
+                        rsDB.Update()
+                        rsDB.Close()
+                        ' Reloads the grid so the new row is visible.
+                        VelgFraBase(True, False)
+                    End If
+                Else
+                    UserMessage.ShowError(urlResult.error_message)
+                End If
+            End If
+        Catch ex As Exception
+            UserMessage.ShowError("eQulan error: " & ex.Message)
+        End Try
+    End Sub
 End Class

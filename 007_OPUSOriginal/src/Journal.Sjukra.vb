@@ -1,4 +1,6 @@
-' Left out: members moved unchanged out of Journal.frm.4.vb; they wait for 022's OPUS.DataAccess.Dental.SjukraFacade (left out of 022: the Icelandic Sjukra TLK types).
+' Left out: members moved unchanged out of Journal.frm.4.vb. Re-checked s8: 022's SjukraFacade stands now; they wait for another
+' version's Sjukra adjuster (SjukraCompensationAdjuster.GetCompensationFromRow; GetInvoicedExtractedSuperfluousTeeth as a list
+' of row IDs, where 022's gives the quadrants' counts).
 Imports vb = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports System.ComponentModel

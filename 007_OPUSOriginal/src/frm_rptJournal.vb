@@ -8,7 +8,8 @@ Imports OPUS.UI.General
 ' 2 done, 3 the other rows (texts, economy), 4 deleted rows, 5 the other clinics' rows), whose (optBehandler: 0 the
 ' active employee's, 1 the active clinic's, 2 everybody's), which (optUtvalg: 0 the whole journal, 1 the rows chosen in
 ' the grid), fees and refunds shown (chkHon, chkTVR), anonymised (chkAnonymize_Journal) and the period; OK prints
-' rptJournal over the patient's rows (modAReports.journal_rs, which the report walks), in the plainest layout.
+' rptJournal over the patient's rows (modAReports.journal_rs, which the report walks), in the plainest layout; in Sweden
+' after frmJournalPrint (the orderer and the copies, its text kept in the print audit).
 Friend Class frm_rptJournal
     Inherits OPUS.UI.General.frmBase
 
@@ -146,6 +147,17 @@ Friend Class frm_rptJournal
             Next
             modAReports.journal_rs = cmd.Execute()
 
+            ' In Sweden the print asks who ordered it and how many copies (frmJournalPrint), and the journal's print audit
+            ' keeps the order's text.
+            Dim copies As Integer = 1
+            Dim orderText As String = ""
+            If OpusLang = UpgradeSupport.LANG.SWEDEN Then
+                Using order As New frmJournalPrint
+                    If order.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                    copies = Math.Max(1, order.numberOfCopies)
+                    orderText = order.strRecordText
+                End Using
+            End If
             Dim rpt As New rptJournal
             rpt.StartDato = If(dtFrom.Checked, dtFrom.Value.Date, Date.MinValue)
             rpt.SlutDato = If(dtTo.Checked, dtTo.Value.Date, Date.MinValue)
@@ -162,7 +174,12 @@ Friend Class frm_rptJournal
             If preview Then
                 OPUS.UI.General.PrintUI.PrintReport(rpt, OPUS.UI.General.PrintType.Preview)
             Else
-                OPUS.UI.General.PrintUI.PrintReport(rpt, OPUS.UI.General.PrintType.Laser)
+                For i As Integer = 1 To copies
+                    OPUS.UI.General.PrintUI.PrintReport(rpt, OPUS.UI.General.PrintType.Laser)
+                Next
+                If orderText <> "" Then
+                    MainOpus.Audit.AddRecord(pubWID, pubCID, GLBPID, clsAudit.AuditTable.Record, 0, 0, clsAudit.AuditType.PrintOut, clsAudit.AuditEvent.ViewRecord, clsAudit.AuditSeverity.Medium, orderText, False)
+                End If
             End If
         Catch ex As Exception
             VisErr(Me, ex, "frm_rptJournal.PrintJournal")

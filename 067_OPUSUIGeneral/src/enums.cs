@@ -51,6 +51,8 @@ namespace OPUS.UI.General
 		GridField = General, Operational = General,
 		// frmNOTrygdRegning's designer (s4-forms2); likewise General.
 		MobileNr = General, DateTime = General, IntNum = General,
+		// 007's frmJournalPrint designer (s8); likewise General.
+		TextString = General,
 		// BetAvt's amount boxes: a number field (the Number rule).
 		NumberT = Number,
 		// The names 007's frm_Tekniker designer pieces pass; likewise General.
