@@ -471,4 +471,26 @@ Partial Public Class Journal
         invoiceRow.Close()
 
     End Sub
+
+    Private Sub BypassTodaysCode(ByVal sender As Object, ByVal e As BusinessLogic.EventArg.BypassTodaysCodeArgs)
+
+        Dim userDiag As New OPUS.UI.Main.frmDeletePermanentReason
+
+        If userDiag.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+
+            Dim userText As String = userDiag.txtReason.Text
+
+            ' The reason must be 20 to 255 characters inclusive. Otherwise e.Verified is left
+            ' untouched, so the caller sees it as not verified. Cancelling the dialog shows no
+            ' message at all.
+            If userText.Length >= 20 AndAlso userText.Length <= 255 Then
+                e.Verified = True
+                e.ReasonText = userText
+            Else
+                UserMessage.ShowError("Not verified, try again!")
+            End If
+        End If
+
+
+    End Sub
 End Class

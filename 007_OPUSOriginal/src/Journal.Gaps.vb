@@ -6,7 +6,7 @@ Option Explicit On
 ' IsCombiSelectionSurfaceAndRoot, AddComboBoxToothItem, ExaminationFormType, PrintKelaSV3 (issue 38 writes them), then for
 ' 032's EArchiveFunctions (left out of 032: another version's Finnish e-archive model of 050, about 40 members) and PrintPerio;
 ' the others for 032 pieces left out (SubscriptionFunctions, frmSignaturePreview, PersonalServiceHelper, the e-prescription
-' helper), the edition code UtgK, frmDeletePermanentReason and the STB contract row
+' helper), 022's eQulan proxy (Journal.EQulan.vb), the edition code UtgK, frmDeletePermanentReason and the STB contract row
 ' CreateSeDentalCareContractSTBRecord(pid, type, aid), which stand nowhere.
 Imports ADODB
 Imports ActiveReports
@@ -1008,29 +1008,6 @@ Partial Public Class Journal
             ' The dental forms are refreshed only when the subscription was actually ended.
             OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
         End If
-    End Sub
-
-    ' From Journal.20.vb; waits for: Type 'OPUS.UI.Main.frmDeletePermanentReason' is not defined.
-    Private Sub BypassTodaysCode(ByVal sender As Object, ByVal e As BusinessLogic.EventArg.BypassTodaysCodeArgs)
-
-        Dim userDiag As New OPUS.UI.Main.frmDeletePermanentReason
-
-        If userDiag.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-
-            Dim userText As String = userDiag.txtReason.Text
-
-            ' The reason must be 20 to 255 characters inclusive. Otherwise e.Verified is left
-            ' untouched, so the caller sees it as not verified. Cancelling the dialog shows no
-            ' message at all.
-            If userText.Length >= 20 AndAlso userText.Length <= 255 Then
-                e.Verified = True
-                e.ReasonText = userText
-            Else
-                UserMessage.ShowError("Not verified, try again!")
-            End If
-        End If
-
-
     End Sub
 
     ' From Journal.20.vb; waits for: Type 'UI.Main.frmSignaturePreview' is not defined.

@@ -48,8 +48,17 @@ Partial Public Class Journal
                 Next
             Next
         End If
-        ' In the main window (MDI child) the journal is filled at once; built without a parent (InitializeNoShow) it waits.
-        If Me.MdiParent IsNot Nothing Then ActiveEmployeeChanged(Me, System.EventArgs.Empty)
+        ' In the main window (MDI child) the journal's file handling (fileController, which the grid fill and the files menu
+        ' read, and whose deletions and day's-code bypass Journal handles) is made, and the journal filled; built without a
+        ' parent (InitializeNoShow) it waits.
+        If Me.MdiParent IsNot Nothing Then
+            If fileController Is Nothing Then
+                fileController = New OPUS.BusinessLogic.Controllers.FileController()
+                AddHandler fileController.FileDeleted, AddressOf FileDeleted
+                AddHandler fileController.BypassDailyCode, AddressOf BypassTodaysCode
+            End If
+            ActiveEmployeeChanged(Me, System.EventArgs.Empty)
+        End If
     End Sub
 
     ''' <summary>
