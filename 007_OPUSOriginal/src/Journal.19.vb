@@ -416,4 +416,29 @@ Partial Public Class Journal
             UserMessage.ShowError("eQulan error: " & ex.Message)
         End Try
     End Sub
+
+    Private Sub ShowPrescription(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Try
+            Dim ec = New BusinessLogic.Controllers.ExternalUserController()
+            ' The password is passed on in its encrypted form and is not decrypted here.
+            Dim EncryptedPassword As Object = ec.GetEncryptedPassword(OpusGlobal.Instance.ActiveUser.UserID)
+
+            Dim NorwayFMHelper As New OPUS.UI.Main.Helper.EPrescriptionNorwayFMHelper
+
+            Dim FMOrganization As BusinessLogic.Entities.Eprescription.FMOrganization = NorwayFMHelper.GetFMOrganization
+
+            Dim ea As New BusinessLogic.EventArg.OpenView.OpenEprescriptionNorwayEventArgs()
+            ea.EprescriptionController = New BusinessLogic.Controllers.EprescriptionController(New Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter())
+            ea.PatientRow = OpusGlobal.Instance.ActiveCustomer.drActor
+            ea.UserName = OpusGlobal.Instance.ActiveUser.UserName
+            ea.UserPassword = EncryptedPassword
+            ea.RecordID = CInt(objJr.rs.Fields("ID").Value)
+            ea.HerId = FMOrganization.HerId
+            BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(Me, ea, BusinessLogic.Coordinators.MessageQueues.General)
+        Catch ex As Exception
+            HandleError(ex)
+        End Try
+
+    End Sub
 End Class

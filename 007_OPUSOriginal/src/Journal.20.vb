@@ -493,4 +493,16 @@ Partial Public Class Journal
 
 
     End Sub
+
+    Private Sub MenuEndSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Dim linkedTBID As Integer = DataKonv.IkkeNullInteger(objJr.rs.Fields("RefTBID").Value)
+        Dim subscriptionId As Integer = DataKonv.IkkeNullInteger(objJr.rs.Fields("AID").Value)
+
+        Dim subscriptionHelper As New SubscriptionFunctions
+        If subscriptionHelper.EndSubscriptionForMessageId(Me, linkedTBID, subscriptionId) Then
+            ' The dental forms are refreshed only when the subscription was actually ended.
+            OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
+        End If
+    End Sub
 End Class

@@ -5,8 +5,8 @@ Option Explicit On
 ' waits for issue 38's part of frmJrLinje: its LoadForm and Lagre (frmJrLinje.Waiting.vb), the private Tn it sets, and
 ' IsCombiSelectionSurfaceAndRoot, AddComboBoxToothItem, ExaminationFormType, PrintKelaSV3 (issue 38 writes them), then for
 ' 032's EArchiveFunctions (left out of 032: another version's Finnish e-archive model of 050, about 40 members) and PrintPerio;
-' the others for 032 pieces left out (SubscriptionFunctions, frmSignaturePreview, PersonalServiceHelper, the e-prescription
-' helper), 022's eQulan proxy (Journal.EQulan.vb), the edition code UtgK, frmDeletePermanentReason and the STB contract row
+' the others for 032 pieces left out (frmSignaturePreview: no Florentis stand-in; PersonalServiceHelper: the PRIVILIX
+' register), the edition code UtgK and the STB contract row
 ' CreateSeDentalCareContractSTBRecord(pid, type, aid), which stand nowhere.
 Imports ADODB
 Imports ActiveReports
@@ -969,45 +969,6 @@ Partial Public Class Journal
         ' An Exit Sub inside the Try skips this line. The feature end is logged only after a full
         ' run or a caught exception.
         BusinessLogic.PerformanceLogger.Instance.FeatureEnded("InitNyJrLn")
-    End Sub
-
-    ' From Journal.19.vb; waits for: Type 'Rallavik.UI.Main.Helper.EPrescriptionNorwayFMHelper' is not defined.
-    Private Sub ShowPrescription(ByVal sender As Object, ByVal e As System.EventArgs)
-
-        Try
-            Dim ec = New BusinessLogic.Controllers.ExternalUserController()
-            ' The password is passed on in its encrypted form and is not decrypted here.
-            Dim EncryptedPassword As Object = ec.GetEncryptedPassword(OpusGlobal.Instance.ActiveUser.UserID)
-
-            Dim NorwayFMHelper As New Rallavik.UI.Main.Helper.EPrescriptionNorwayFMHelper
-
-            Dim FMOrganization As BusinessLogic.Entities.Eprescription.FMOrganization = NorwayFMHelper.GetFMOrganization
-
-            Dim ea As New BusinessLogic.EventArg.OpenView.OpenEprescriptionNorwayEventArgs()
-            ea.EprescriptionController = New BusinessLogic.Controllers.EprescriptionController(New Rallavik.ERecept.Adapters.ProxyForskrivningsModulAdapter())
-            ea.PatientRow = OpusGlobal.Instance.ActiveCustomer.drActor
-            ea.UserName = OpusGlobal.Instance.ActiveUser.UserName
-            ea.UserPassword = EncryptedPassword
-            ea.RecordID = CInt(objJr.rs.Fields("ID").Value)
-            ea.HerId = FMOrganization.HerId
-            BusinessLogic.Coordinators.MessageBroker.Instance().PostMessage(Me, ea, BusinessLogic.Coordinators.MessageQueues.General)
-        Catch ex As Exception
-            HandleError(ex)
-        End Try
-
-    End Sub
-
-    ' From Journal.20.vb; waits for: Type 'SubscriptionFunctions' is not defined.
-    Private Sub MenuEndSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-        Dim linkedTBID As Integer = DataKonv.IkkeNullInteger(objJr.rs.Fields("RefTBID").Value)
-        Dim subscriptionId As Integer = DataKonv.IkkeNullInteger(objJr.rs.Fields("AID").Value)
-
-        Dim subscriptionHelper As New SubscriptionFunctions
-        If subscriptionHelper.EndSubscriptionForMessageId(Me, linkedTBID, subscriptionId) Then
-            ' The dental forms are refreshed only when the subscription was actually ended.
-            OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
-        End If
     End Sub
 
     ' From Journal.20.vb; waits for: Type 'UI.Main.frmSignaturePreview' is not defined.
