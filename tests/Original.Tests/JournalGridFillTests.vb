@@ -132,6 +132,7 @@ Public Class JournalMenuTests
     Public Sub AnonymousPrintItemOpensThePrintWindowAnonymised()
         Dim shown As New List(Of Form)
         Dim anonymised As Boolean, locked As Boolean
+        DrainStrayTimers()
         Using j As New Journal(New Size(800, 600))
             j.InitializeNoShow()
             Using closer As New Timer With {.Interval = 200}
@@ -153,6 +154,20 @@ Public Class JournalMenuTests
         Assert.Contains(shown, Function(f) TypeOf f Is frm_rptJournal)
         Assert.True(anonymised)
         Assert.True(locked)
+    End Sub
+
+    ' Forms other tests built may leave a running Timer behind (frm_Tekniker has no Dispose override, so its Timer1,
+    ' enabled at 1 s, outlives the form and ticks once in the next message loop). The print window's modal loop would
+    ' run that tick; let it tick here first so it is not counted against this test.
+    Private Shared Sub DrainStrayTimers()
+        Dim until = DateTime.Now.AddMilliseconds(1100)
+        While DateTime.Now < until
+            Try
+                Application.DoEvents()
+            Catch
+            End Try
+            Threading.Thread.Sleep(20)
+        End While
     End Sub
 
 End Class
