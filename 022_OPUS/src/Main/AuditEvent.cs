@@ -99,6 +99,6 @@ namespace OPUS.Main
         AgreementNoCall = 112, AddedMedisine = 113, ChangedMedisine = 114, AddedMedisineFromMPF = 115,
         TreatmentTimeSyncDeactivated = 116, TreatmentTimeSyncActivated = 117,
         // new (s8): 007 Journal's file deletions and the auto-reader status change name these.
-        DeleteFileHandling = 118, DeleteFileHandlingPermanently = 119, DeleteFileHandlingReason = 120, JournalToAutoReaderStatus = 121
+        DeleteFileHandling = 122, DeleteFileHandlingPermanently = 123, DeleteFileHandlingReason = 124, JournalToAutoReaderStatus = 125
     }
 }

@@ -799,19 +799,20 @@ namespace OPUS.Main
         TrygdeSoknad = 1481,
         // 007's Journal (s8): the file, e-prescription, locked-document and received-referral rights under the names its
         // menus use; the psychologist's three record modes, the Elderix journal view, the auto-reader status change, the
-        // transfer (OpusTfr) and the planned/done notes have no seed or upgrade step: new (well clear of the last one).
+        // transfer (OpusTfr) and the planned/done notes have no seed or upgrade step: new (clear of the
+        // other helpers' 1491 and 1501-1523, s8).
         AddFileHandling = Journal_FileHandling,
         DeleteFile = Application_AllowFileDeletionWithoutTodaysCode,
         EPrecription = E_Prescription,
         Dokument = Edit_SignedAndPreviousYearDocuments,
         ReceivedReferral = Journal_ReferralRegistration,
-        Patient_Psychology_Diagnosis = 1501,
-        Patient_Psychology_Planned_Treatment = 1502,
-        Patient_Psychology_Completed_Treatment = 1503,
-        ElderixJournalView = 1504,
-        JournalChangeAutoReader = 1505,
-        OpusTfr = 1506,
-        Jr_Note_P = 1507,
-        Jr_Note_U = 1508
+        Patient_Psychology_Diagnosis = 1531,
+        Patient_Psychology_Planned_Treatment = 1532,
+        Patient_Psychology_Completed_Treatment = 1533,
+        ElderixJournalView = 1534,
+        JournalChangeAutoReader = 1535,
+        OpusTfr = 1536,
+        Jr_Note_P = 1537,
+        Jr_Note_U = 1538
     }
 }

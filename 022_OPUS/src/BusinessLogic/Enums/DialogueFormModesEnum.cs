@@ -7,8 +7,8 @@ namespace OPUS.BusinessLogic.Enums
         SAVED_NOT_SEND = 2,
         NEW_ANSER = 3,
         ANSWER = 4,
-        // 007's Journal (s8): the message view and the sent-in view; the next free values.
-        MessagesView = 5,
-        SentInMessagesView = 6
+        // 007's Journal (s8): the message view and the sent-in view; values clear of the other helpers' (Edit 5, Update 6, s8).
+        MessagesView = 7,
+        SentInMessagesView = 8
     }
 }

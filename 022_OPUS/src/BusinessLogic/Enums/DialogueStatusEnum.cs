@@ -7,7 +7,7 @@ namespace OPUS.BusinessLogic.Enums
         UNREAD = 1,
         READ = 2,
         ANSWERD = 3,
-        // 007's Journal (s8): replies sent in bulk; the next free value.
-        ResponseIsSentInBolk = 4
+        // 007's Journal (s8): replies sent in bulk; a value clear of the other helpers' (Editing 4, s8).
+        ResponseIsSentInBolk = 5
     }
 }
