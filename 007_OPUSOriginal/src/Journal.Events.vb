@@ -600,4 +600,130 @@ Partial Public Class Journal
         mnuGetPreRequest_Click(eventSender, eventArgs)
     End Sub
 #End Region
+
+    ' VelgFraBase reads the filter boxes (chkVis1_4 planned steps, chkVis1_6 deleted rows, chkVis1_7 teeth, chkVis2_1..5
+    ' the sums), so a click fetches the grid again.
+    Private Sub chkVis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _
+        chkVis1_1.Click, _
+        chkVis1_2.Click, _
+        chkVis1_3.Click, _
+        chkVis1_4.Click, _
+        chkVis1_5.Click, _
+        chkVis1_6.Click, _
+        chkVis1_7.Click, _
+        chkVis2_1.Click, _
+        chkVis2_2.Click, _
+        chkVis2_3.Click, _
+        chkVis2_4.Click, _
+        chkVis2_5.Click, _
+        chkVis2_6.Click, _
+        chkVis2_7.Click, _
+        chkVis2_8.Click, _
+        chkVis2_9.Click, _
+        chkVis2_10.Click, _
+        chkVis2_11.Click, _
+        chkVis2_12.Click, _
+        chkVis2_13.Click, _
+        chkVis2_14.Click, _
+        chkVis2_15.Click, _
+        chkVis2_16.Click
+        VelgFraBase(True, False)
+    End Sub
+
+    ' Search (shown beside the two dates for actors that are not patients): the grid is fetched again for the dates,
+    ' which VelgFraBase reads (cboDato1/cboDato2, the end date taken a day forward).
+    Private Sub cmdSearch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSearch.Click
+        VelgFraBase(True, False)
+    End Sub
+
+    Private Sub RefreshAfterNewLine()
+        VisTenner()
+        VelgFraBase(True, False)
+        OPUS.Global.OpusGlobal.Instance().DoRefreshDentalForms(Me, True, False)
+    End Sub
+
+    Friend Sub mnuShowDialogue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuShowDialogue.Click
+        ShowElectronicDialogue()
+    End Sub
+
+    ' The journal printout dialog, as the planned print's patient list opens it.
+    Friend Sub JournalM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Click
+        Dim frmJrn As New frm_rptJournal
+        frmJrn.ShowDialog()
+    End Sub
+
+    Friend Sub JournalM_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles JournalM.Popup
+        JournalM_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The row's amount (frmEndreJrBel writes it into objJr.rs); the grid is fetched again, as after the row menu.
+    Friend Sub mAEndreBel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBel.Click
+        Dim f As New frmEndreJrBel
+        f.ShowDialog()
+        VelgFraBase(True, False)
+    End Sub
+
+    Friend Sub mAEndreBel_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mAEndreBel.Popup
+        mAEndreBel_Click(eventSender, eventArgs)
+    End Sub
+
+    ' The picture panel beside the grid follows the grid's width (ResizeXrayPanel's slider-only path).
+    Private Sub DV_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles DV.Resize
+        ResizeXrayPanel(True)
+    End Sub
+
+    ' Sign the row (shown for an unsigned row of status U): as SignAllLines signs all of the worker's rows, after the
+    ' same password check, for this row only; then the grid is fetched again.
+    Friend Sub mnuSignJournal_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Click
+        If Not (UpgradeSupport.CheckPassword(UpgradeSupport.OPUS_PW_Type.cPW_Worker, -1, "-1", -1, "-1") = True) Then Exit Sub
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = AdoCon
+        cmd.CommandType = ADODB.CommandTypeEnum.adCmdText
+        cmd.CommandText = "UPDATE Journal SET SignDato = ?, SBID = ? WHERE ID = ? AND SignDato IS NULL AND BID = ?"
+        cmd.Parameters.Append(cmd.CreateParameter("SignDato", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, , Now))
+        cmd.Parameters.Append(cmd.CreateParameter("SBID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , pubWID))
+        cmd.Parameters.Append(cmd.CreateParameter("ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)))
+        cmd.Parameters.Append(cmd.CreateParameter("BID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , pubWID))
+        cmd.Execute()
+        VelgFraBase(True, False)
+    End Sub
+
+    Friend Sub mnuSignJournal_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSignJournal.Popup
+        mnuSignJournal_Click(eventSender, eventArgs)
+    End Sub
+
+    ' A mouse button released over the grid opens the row menus (ShowRightClickMenu) for the cell under the pointer.
+    Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DV.MouseUp
+        Dim hit As DataGridView.HitTestInfo = DV.HitTest(e.X, e.Y)
+        ShowRightClickMenu(hit.RowIndex, hit.ColumnIndex, e.Button)
+    End Sub
+
+    ' The settlement button (cmdStart 10, shown for OpusLang 0, 1 and 4 in the performed-treatment views) runs
+    ' cmdStart_Action's case 10 (HELFO, FK or Icelandic settlement), as every cmdStart button does.
+    Private Sub _cmdStart_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cmdStart_10.Click
+        cmdStart_Action(sender, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    ' waits for: JOURNAL1.DeletePartialInvoice (JOURNAL1.8.Gaps.vb)
+    ' The row's part invoice deleted (JOURNAL1.DeletePartialInvoice over the row and its invoice), then the grid again.
+    Friend Sub mDeletePartInvoice_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Click
+        If objJr.rs.EOF Then Exit Sub
+        JOURNAL1.DeletePartialInvoice(CInt(objJr.rs.Fields("ID").Value), CInt(DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)))
+        VelgFraBase(True, False)
+    End Sub
+    Friend Sub mDeletePartInvoice_Popup(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mDeletePartInvoice.Popup
+        mDeletePartInvoice_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuRemittanceResponse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceResponse.Click
+        ShowRemittanceResponse()
+    End Sub
+
+    Friend Sub mnuRemittanceCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceCancel.Click
+        CancelRemittance()
+    End Sub
+
+    Friend Sub mnuRemittanceHalsonet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceHalsonet.Click
+        ShowRemittanceHalsonet()
+    End Sub
 End Class

@@ -105,6 +105,8 @@ namespace OPUS.Main
         // 056's main window audits a health declaration saved (new or changed) under these names: the health data events.
         InsertHealth = InsertHealthData, UpdateHealth = UpdateHealthData,
         // new: 056's main window audits an attempt to open a patient with address protection (code 6/7) without the right.
-        AttemptWrongAdrProtLvl6Or7Pat = 121
+        AttemptWrongAdrProtLvl6Or7Pat = 121,
+        // new (s8): 007 Journal's file deletions and the auto-reader status change name these.
+        DeleteFileHandling = 122, DeleteFileHandlingPermanently = 123, DeleteFileHandlingReason = 124, JournalToAutoReaderStatus = 125
     }
 }

@@ -41,6 +41,8 @@ namespace OPUS.Main
         UNDEFINED = NotDefined,
         // 056's main window: a health declaration's record (the health table) and an entry about no table.
         DCHealthDeclaration = Health_health,
-        NotSet = None
+        NotSet = None,
+        // 007 Journal's auto-reader status change names no table: NotDefined under another name.
+        Undefined = NotDefined
     }
 }

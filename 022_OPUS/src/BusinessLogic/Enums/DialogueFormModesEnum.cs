@@ -15,6 +15,9 @@ namespace OPUS.BusinessLogic.Enums
         Reply = ANSWER,
         Forward = NEW_ANSER,
         Edit = 5,
-        Update = 6
+        Update = 6,
+        // 007's Journal (s8): the message view and the sent-in view; values clear of the other helpers' (Edit 5, Update 6, s8).
+        MessagesView = 7,
+        SentInMessagesView = 8
     }
 }

@@ -8,6 +8,8 @@ namespace OPUS.BusinessLogic.Enums
         READ = 2,
         ANSWERD = 3,
         // A dialogue saved as a draft (006's DialogueUIController); stored by name, the next free value
-        Editing = 4
+        Editing = 4,
+        // 007's Journal (s8): replies sent in bulk; a value clear of the other helpers' (Editing 4, s8).
+        ResponseIsSentInBolk = 5
     }
 }

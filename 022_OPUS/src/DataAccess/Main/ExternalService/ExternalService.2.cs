@@ -54,7 +54,9 @@ namespace OPUS.DataAccess.Main.ExternalService
             // 007's frmJrLinje (s8): the deflection report of the journal entry (new), and the patient transaction journal
             // it sends the deflection to, cast to the LANVIVIO service: that service under another name.
             SolvonoReportDeflection,
-            PatientTransaksjonsJournal = LANVIVIO
+            PatientTransaksjonsJournal = LANVIVIO,
+            // 007's Journal (s8): the e-prescription service under another name.
+            EPrecription = eRecept
         }
 
         public enum ButtonName
