@@ -346,4 +346,163 @@ Partial Public Class Journal
         e.PasswordVerified = CheckPassword(OPUS_PW_Type.cPW_Worker, GetProviderEmployeeID(e.JournalSBID))
     End Sub
 
+
+    Private Function CanEditLockedDocumentRow(kode As Integer) As Boolean
+        ' In release builds locked document rows are never editable.
+        If BusinessLogic.Const.General.IsRelease Then
+            Return False
+        End If
+
+        Dim codes As Integer() = {22100, 22150, 29392, 29399, 32100, 32101, _
+                                  32102, 32103, 32104, 22800, 22801, 22802, _
+                                  22803, 22805, 22806, 22850}
+        ' The code must be in the list, and the user must also have Modify access to documents.
+        Return Array.IndexOf(codes, kode) >= 0 AndAlso
+               OpusGlobal.Instance().Permission.HasAccess(Main.Entity.Dokument, Main.Permission.Modify)
+    End Function
+
+    Private Function IsExportedInvoiceRow(id As Integer) As Boolean
+
+        Dim controller As New BusinessLogic.Controllers.JournalController()
+        Dim journalRow As DataRow = controller.GtalsaNixRow(id)
+        ' Only Kode 22000 rows can count as exported invoice rows; every other row returns False.
+        If journalRow("Kode") = 22000S Then
+            Dim invoiceID As Integer = DataKonv.IkkeNullInteger(journalRow("FaktId"))
+            Return BusinessLogic.Facade.Economy.InvoiceExport.IsInvoiceExported(invoiceID)
+        End If
+
+        Return False
+
+    End Function
+
+    Private Function IsInvoiceExported(invoiceRow As DataRow) As Boolean
+        Return CShort(invoiceRow("PurreStatus")) = InvoiceStatus.Sent
+    End Function
+
+    Private Function IsMainInvoice(invoiceRow As DataRow) As Boolean
+        Return CShort(invoiceRow("Type")) = DbInvoice.InvoiceType.MainInvoice
+    End Function
+
+    Private Sub mnuSjukraApplicationItem_Click(sender As Object, e As System.EventArgs)
+        Dim journalIds = GetSelectedRowsApplication()
+        If journalIds.Count = 0 Then
+            UserMessage.ShowWarning(ProjectResources.Journal_MissingSelectedPlannedTreatment)
+            Return
+        End If
+
+        Dim clickedItem = DirectCast(sender, MenuItem)
+
+        Dim applicationType As BusinessLogic.Enums.SjukraApplicationType
+
+        ' Menu items are told apart by their Name, so renaming one in the designer changes its
+        ' type. Any other sender falls through to KäkkirugiBehandling.
+        If clickedItem.Name = "mnuSjukraApplication1" Then
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.KortTidTandVård
+
+        ElseIf clickedItem.Name = "mnuSjukraApplication2" Then
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.UtvidadVård
+
+        ElseIf clickedItem.Name = "mnuSjukraApplication3" Then
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.KäkOrtopedisk
+
+        ElseIf clickedItem.Name = "mnuSjukraApplication4" Then
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.PlastiskKirurgi
+        Else
+            applicationType = BusinessLogic.Enums.SjukraApplicationType.KäkkirugiBehandling
+        End If
+
+        Dim applicationArgs As New OPUS.BusinessLogic.EventArg.OpenSjukraApplicationEventArgs()
+        applicationArgs.ApplicationType = applicationType
+        applicationArgs.ApplicationId = -1
+        applicationArgs.JournalIds = journalIds
+
+        OpenApplication(sender, applicationArgs)
+
+    End Sub
+
+    Private Sub mnuChangeBuyersReference_Click(sender As System.Object, e As System.EventArgs)
+
+        Dim optinController As New OPUS.BusinessLogic.Controllers.OptinController
+        Dim optinIsEnabledInBusiness = optinController.IsOptinEnabledInBELSAVEL(_opusGlobal.ActiveBusiness.ActorID())
+        ' If opt-in is not enabled for the business, the menu does nothing and shows no message.
+        If Not optinIsEnabledInBusiness Then
+            Return
+        End If
+        Dim invoiceID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)
+        ' Persons check the invoice reached through the connected payment and edit OrderReference.
+        ' All other actor types check the invoice itself and edit EHFReference.
+        If _opusGlobal.ActiveCustomer.ActorType = Opus.Data.Main.ActorType.Person Then
+            If IsConnectedInvoiceRowExported(invoiceID) Then
+                UserMessage.ShowInformation(ProjectResources.frmJournal_ConnectedInvoiceRowIsExported)
+                Return
+            End If
+        ElseIf IsInvoiceRowExported(invoiceID) Then
+
+            UserMessage.ShowInformation(ProjectResources.frmJournal_InvoiceRowIsExported)
+            Return
+        End If
+
+        ' Fetch reference value from database record for this journal row's linked invoice
+        Dim invoiceRow As New ADODB.Recordset
+        invoiceRow.Open("SELECT ID, OrderReference, EHFReference FROM Betaling WHERE ID = " & invoiceID, AdoCon, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+
+        If _opusGlobal.ActiveCustomer.ActorType = Opus.Data.Main.ActorType.Person Then
+            Dim currentReference = invoiceRow.Fields("OrderReference").Value.ToString()
+            Dim newReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeBuyersReference, ProjectResources.frmJournal_mnuChangeBuyersReference + ":", currentReference, Windows.Forms.HorizontalAlignment.Left)
+            ' An empty answer leaves the reference unchanged, so a reference cannot be cleared
+            ' here. The recordset is closed before returning.
+            If newReference = "" Then
+                invoiceRow.Close()
+                Return
+            End If
+            invoiceRow.Fields("OrderReference").Value = newReference
+
+        Else
+            Dim currentReference = invoiceRow.Fields("EHFReference").Value.ToString()
+            Dim newReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeBuyersReference, ProjectResources.frmJournal_mnuChangeBuyersReference + ":", currentReference, Windows.Forms.HorizontalAlignment.Left)
+            If newReference = "" Then
+                invoiceRow.Close()
+                Return
+            End If
+            invoiceRow.Fields("EHFReference").Value = newReference
+        End If
+
+        invoiceRow.Update()
+        invoiceRow.Close()
+
+    End Sub
+
+    Private Sub BypassTodaysCode(ByVal sender As Object, ByVal e As BusinessLogic.EventArg.BypassTodaysCodeArgs)
+
+        Dim userDiag As New OPUS.UI.Main.frmDeletePermanentReason
+
+        If userDiag.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+
+            Dim userText As String = userDiag.txtReason.Text
+
+            ' The reason must be 20 to 255 characters inclusive. Otherwise e.Verified is left
+            ' untouched, so the caller sees it as not verified. Cancelling the dialog shows no
+            ' message at all.
+            If userText.Length >= 20 AndAlso userText.Length <= 255 Then
+                e.Verified = True
+                e.ReasonText = userText
+            Else
+                UserMessage.ShowError("Not verified, try again!")
+            End If
+        End If
+
+
+    End Sub
+
+    Private Sub MenuEndSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Dim linkedTBID As Integer = DataKonv.IkkeNullInteger(objJr.rs.Fields("RefTBID").Value)
+        Dim subscriptionId As Integer = DataKonv.IkkeNullInteger(objJr.rs.Fields("AID").Value)
+
+        Dim subscriptionHelper As New SubscriptionFunctions
+        If subscriptionHelper.EndSubscriptionForMessageId(Me, linkedTBID, subscriptionId) Then
+            ' The dental forms are refreshed only when the subscription was actually ended.
+            OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
+        End If
+    End Sub
 End Class

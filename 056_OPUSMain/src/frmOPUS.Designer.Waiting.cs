@@ -122,16 +122,12 @@ namespace OPUS.Main
             this.mnuPredefinedBookings.Click += new System.EventHandler(mnuPredefinedBookings_Click);
             // line 1104
             this.mnuAppointmentBookTexts.Click += new System.EventHandler(mnuAppointmentBookTexts_Click);
-            // line 1147
-            this.mnuTreatmentList.Click += new System.EventHandler(mnuTreatmentList_Click);
             // line 1184
             this.mnuDiscountGroups.Click += new System.EventHandler(mnuDiscountGroups_Click);
             // line 1213
             this.mnuHealthID.Click += new System.EventHandler(mnuHealthID_Click);
             // line 1260
             this.mnuAllProvInfo.Click += new System.EventHandler(mnuAllEmployeesInfo_Click);
-            // line 1290
-            this.mnuLicense.Click += new System.EventHandler(mnuLicense_Click);
             // line 1297
             this.mnuExternalServicesDatabase.Click += new System.EventHandler(mnuExternalServicesDatabase_Click);
             // line 1326

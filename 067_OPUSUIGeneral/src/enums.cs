@@ -51,6 +51,8 @@ namespace OPUS.UI.General
 		GridField = General, Operational = General,
 		// frmNOTrygdRegning's designer (s4-forms2); likewise General.
 		MobileNr = General, DateTime = General, IntNum = General,
+		// 007's frmJournalPrint designer (s8); likewise General.
+		TextString = General,
 		// BetAvt's amount boxes: a number field (the Number rule).
 		NumberT = Number,
 		// The names 007's frm_Tekniker designer pieces pass; likewise General.
@@ -304,7 +306,9 @@ namespace OPUS.UI.General
 		// 007's BetAvt prints the payment plan's grid (rptTrueDBGrid) with it: a plain report, the Standard profile.
 		opBetalingsplan = Standard,
 		// 007's outstanding invoices (Utestående) print their grid with it: a plain report, the Standard profile.
-		Printout = Standard
+		Printout = Standard,
+		// 006's DeviationViewModel prints a journal line's deviation report (rptDeviationReport) with it: a plain report, the Standard profile.
+		AReport = Standard
 	}
 
 	/// <summary>

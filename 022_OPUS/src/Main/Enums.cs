@@ -221,7 +221,9 @@ namespace OPUS.Main
         Qatar = 0x80000,
         // 056's main window shows the e-prescription menus of this country; no value in the first commit: new bit that no
         // OpusBuild flag uses.
-        Italy = 0x40000
+        Italy = 0x40000,
+        // 007's Journal (s8) reads Norway by its Norwegian name.
+        Norge = Norway
     }
 
     [Serializable]
@@ -294,7 +296,10 @@ namespace OPUS.Main
         Care = 16,
         Vokenbarnehage = 17,
         // 056's archive list shows its "D-letter" menu in this type; no value in the first commit: new, the next unused number.
-        AccountingProgram = 18
+        AccountingProgram = 18,
+        // 032's frmCustomerHistory shows the school field in Denmark only in this type (the school dental install); no value in the
+        // first commit: new, the next unused number.
+        Schools = 19
     }
 
     [Serializable]
@@ -400,7 +405,13 @@ namespace OPUS.Main
         Digitalrøntgen = Opus,
         // 007's BetAvt (s8-economy) prints the payment plan's part invoices with the credit-information prints
         // (PrintSDelFakturaKI) in this minor type, the rule the payment list keeps for Kredittinformasjon: the same type.
-        OpusKrone = Kredittinformasjon
+        OpusKrone = Kredittinformasjon,
+        // 007's Journal (s8): the company's own report texts with language 0 (ReportText) are TannlegeOPUS's (as rptTilbud);
+        // the student button shows in the dental-education type (Student_Dental, DentEdu); the Swedish remittance items show
+        // in the latest version's type: no bit is left, and this version is the latest, so the plain type (None).
+        ReportText = TannlegeOPUS,
+        Student_Dental = DentEdu,
+        LatestOPUSVersion = None
     }
 
     [Serializable]
@@ -690,7 +701,13 @@ namespace OPUS.Main
         // 007's frm_StatusSok (s7-O) shows the protected-address box with VIEW_DETAILPROTECTEDADDRESS: View_Protected.
         VIEW_DETAILPROTECTEDADDRESS = View_Protected,
         // 055's frmBookingDuration ties its buttons to no permission check.
-        ActionUndefined = NotSet
+        ActionUndefined = NotSet,
+        // 007's Journal (s8): editing others' journal rows asks EditOthers (the All right, beyond one's own); Administrate is
+        // Admin (as Administrere); the Elderix row menus' edit and journal-change rights are the right to modify.
+        EditOthers = All,
+        Administrate = Admin,
+        ElderixDoEdit = Modify,
+        ElderixDoChangeJournal = Modify
     }
 
     [Serializable]

@@ -25,7 +25,9 @@ namespace OPUS.Main
         /// This value is 200807 rather than the next number, so do not treat the values as a
         /// continuous range.
         /// </summary>
-        SeTVR200807 = 200807
+        SeTVR200807 = 200807,
+        // 007's Journal (s8) opens the Swedish claim with no system chosen: None.
+        NotSet = None
     }
 
     [Serializable]
@@ -597,9 +599,15 @@ namespace OPUS.Main
         // new (s8): frmJrLinje shows the 'use the higher reference price' box when setting 9000/47 is set; the first commit
         // gives it no code: the next unused code of group 9000 (OtherSettings ends at 46).
         JRE_UseRsHighRefPriceEnabled = 47,
-        // The Icelandic orthodontic refund rates per class (ORTO11, ORTO101-103), which no file gives, read in the record
-        // settings beside the Icelandic ISSjukraName/ISSjukraPass: unused numbers (the same members and numbers as issue 37's
-        // Journal work gives them, s8).
+        // 007's Journal (s8) reads these under other names: the specialist mode, the simple molars (ExtendedTooth: on gives
+        // InitSurfaces(False), as ExtraSurfaces), graded caries and sibling moderation. TraumeUsesLHPR (the trauma form
+        // asks the HPR number) and the Icelandic orthodontic refund rates per class (ORTO11, ORTO101-103), which no file
+        // gives, are read here beside the Icelandic ISSjukraName/ISSjukraPass: unused numbers.
+        SpecialistMode = SpesialistModus,
+        ExtendedTooth = SimpleMolars,
+        UseCaseCariesJournal = GradertKariesModus,
+        Soskenmoderarsjon = SoskenModerasjon,
+        TraumeUsesLHPR = 904,
         ISOrthoRefundRateORTO11 = 905,
         ISOrthoRefundRateORTO101 = 906,
         ISOrthoRefundRateORTO102 = 907,
