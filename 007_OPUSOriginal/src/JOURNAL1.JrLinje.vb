@@ -1,17 +1,8 @@
 Option Strict Off
 Option Explicit On
-' Written from their callers (s8): frmJrLinje.SetTreatmentsDataGridView shows the material pick lists for a code with
-' material, and Journal deletes the line's MaterialItem rows with it; Journal's new line (InitNyJrLn) puts the marked
+' Written from their callers (s8): Journal's new line (InitNyJrLn) puts the marked
 ' teeth into the line editor's tooth list, opens the examination forms and prints the Finnish SV3 form.
 Partial Module JOURNAL1
-
-    ' A treatment code has material when a material is linked to it (lnkMaterialTreatmentCode, the link the material
-    ' lists of GetMaterialLinerByOCode read).
-    Public Function IsCodeWithMaterial(ByVal code As Integer) As Boolean
-        Dim parameters As New List(Of System.Data.SqlClient.SqlParameter)
-        parameters.Add(New System.Data.SqlClient.SqlParameter("@Code", code))
-        Return OPUS.BusinessLogic.DA.DatabaseFactory.ExecuteScalar("SELECT COUNT(*) FROM lnkMaterialTreatmentCode WHERE TreatmentCode_ID = @Code", Nothing, parameters) > 0
-    End Function
 
     ' A tooth's marked surfaces hold both crown surfaces (bits below 1024, the five surfaces) and root surfaces (bits 1024
     ' and up, ToothSurfaceAdapter's): the two parts are handed back, each for a line of its own.

@@ -7,24 +7,6 @@ Option Explicit On
 Partial Module modIslandsk
 
     ''' <summary>
-    ''' The refund percent of an Icelandic orthodontic class (JOURNAL1.ShowFordelningText, frmJrLinje): the class's
-    ''' record setting; EALM (no refund) and a class without a setting give 0.
-    ''' </summary>
-    Public Function SetRefundRateOrthoIs(ByVal RefClass As OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs) As Integer
-        Dim setting As OPUS.Main.RecordSettings
-        Select Case RefClass
-            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO11 : setting = OPUS.Main.RecordSettings.ISOrthoRefundRateORTO11
-            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO101 : setting = OPUS.Main.RecordSettings.ISOrthoRefundRateORTO101
-            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO102 : setting = OPUS.Main.RecordSettings.ISOrthoRefundRateORTO102
-            Case OPUS.BusinessLogic.Enums.Iceland.OrthoRefundIs.ORTO103 : setting = OPUS.Main.RecordSettings.ISOrthoRefundRateORTO103
-            Case Else : Return 0
-        End Select
-        Dim group As OPUS.General.GroupSetting = New OPUS.Global.OpusSetting(False).GetSettingGroup(5000)
-        If Not group.ContainsKey(CInt(setting)) Then Return 0
-        Return group(CInt(setting)).ValueToInt32()
-    End Function
-
-    ''' <summary>
     ''' The Icelandic applications the settle button offers: the same journal lines as Norsk.AntallTSoknader.
     ''' </summary>
     Public Function AntallTSoknaderIs(ByRef tillegg As Boolean, ByVal b1 As Boolean, ByVal b2 As Boolean, ByVal b3 As Boolean, ByVal RID As Integer, ByVal PID As Integer, ByVal refType As Norsk.OpusNRefType, ByVal b4 As Boolean, ByVal b5 As Boolean) As Integer
