@@ -1,5 +1,5 @@
-' Left out: members moved unchanged out of clsPerio.vb; PerioComponent_PerioInserted waits for SnomedCTStat (stands nowhere), the print members for clsUOPeriodontal's print members (clsUOPeriodontal.Forms.vb). s7-k: StartPerio builds again in clsPerio.vb.
-' Re-checked s7-T (with today's forms in): 4 wait, none compiles yet; first errors: PerioComponent_PerioInserted: BC30002 Type 'SnomedCTStat' is not defined; PrintEpikrise: BC30456 'PrintEpikrise' is not a member of 'clsUOPeriodontal'; PrintEpicriseVisualTeeth: BC30456 'PrintEpicriseVisualTeeth' is not a member of 'clsUOPeriodontal'; PrintParod: BC30456 'PrintParod' is not a member of 'clsUOPeriodontal'.
+' Left out: members moved unchanged out of clsPerio.vb; PerioComponent_PerioInserted waits for frmJrLinje.Lagre (issue 38; SnomedCTStat stands since s8), the print members for clsUOPeriodontal's print members (clsUOPeriodontal.Forms.vb). s7-k: StartPerio builds again in clsPerio.vb.
+' Re-checked s7-T (with today's forms in): 4 wait, none compiles yet; first errors: PerioComponent_PerioInserted (re-checked s8): BC30456 'Lagre' is not a member of 'frmJrLinje'; PrintEpikrise: BC30456 'PrintEpikrise' is not a member of 'clsUOPeriodontal'; PrintEpicriseVisualTeeth: BC30456 'PrintEpicriseVisualTeeth' is not a member of 'clsUOPeriodontal'; PrintParod: BC30456 'PrintParod' is not a member of 'clsUOPeriodontal'.
 Imports OPUS.[Global]
 
 Partial Class clsPerio
