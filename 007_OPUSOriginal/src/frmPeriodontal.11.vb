@@ -516,4 +516,84 @@ Partial Friend Class frmPeriodontal
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Loads the chart settings and picks the starting view from ParodPrintType. It then builds the
+    ''' tabs and closes the form when there is nothing to show.
+    ''' </summary>
+    Private Sub frmPeriodontal_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+
+        ' Any error jumps to ShowMessage, and the rest of Load does not run.
+        On Error GoTo ErrorHandler
+
+        bLoaded = True
+
+        objPreDef = New clsUOPreDefText()
+        PerioCol = New BPerios()
+
+        With PerioCol
+            .IniConnection2(OPUS.Original.modPeriodontal.objUOPeriodontal.Con)
+            If CBool(.MyParodSettings(ParodSettings.eShowDifference).Value) = True Then
+                tsShowDifference.Checked = True
+            End If
+            If CBool(.MyParodSettings(ParodSettings.eShowRed).Value) = True Then
+                tsShowRed.Checked = True
+            End If
+            If CBool(.MyParodSettings(ParodSettings.eViewShowOneJaw).Value) = True Then
+                mnuViewShowOneJaw.Checked = True
+            End If
+        End With
+
+        mnuToolsAutomaticHalf.Checked = CBool(PerioCol.MyParodSettings(ParodSettings.eAutomaticHalf).Value)
+        mnuToolsShowButtonPress.Checked = CBool(PerioCol.MyParodSettings(ParodSettings.eShowButtonPress).Value)
+
+        ' The stored setting must be a valid index into tsScaleStart's items. Otherwise setting
+        ' SelectedIndex throws and the error handler runs.
+        tsScaleStart.SelectedIndex = CInt(PerioCol.MyParodSettings(ParodSettings.eAlwaysStartScalingAt).Value)
+
+        Select Case modPeriodontal.objUOPeriodontal.ParodPrintType
+            Case clsUOPeriodontal.EnumParodPrintType.opEpicriseVisualTeeth
+                modPeriodontal.objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opVisualTeeth
+                tsVisualteeth.Checked = True
+
+            Case Else
+                modPeriodontal.objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opBarChart
+                tsBarchart.Checked = True
+
+        End Select
+        If modPeriodontal.objUOPeriodontal.ShowDeleted = True Then
+            tsDeleted.Checked = True
+        End If
+        Translate() 'On Load
+
+        ' ReDim (256) gives 257 slots, 0 to 256.
+        ReDim strCompareData(256)
+        ReDim strData(256)
+
+        Select Case PrepareTabs()
+            Case 2 'No perio exists yet
+                ' This is set before Close so it is already in effect while the form closes.
+                modPeriodontal.objUOPeriodontal.DontShowUnloadMessage = True
+                MsgBox(UpgradeSupport.LoadResString("parod_252"), MsgBoxStyle.OkOnly)
+                Me.Close()
+                ' Exit Sub right after Close keeps the remaining load steps from running on a
+                ' closing form.
+                Exit Sub
+            Case 0 'User cancel
+                modPeriodontal.objUOPeriodontal.DontShowUnloadMessage = True
+                MsgBox(UpgradeSupport.LoadResString("parod_253"), MsgBoxStyle.OkOnly)
+                Me.Close()
+                Exit Sub
+        End Select
+
+        If modPeriodontal.objUOPeriodontal.EpikrisPerioSpecialist > 0 Then
+            ' For a referral letter the data is shown at once. Other cases rely on FormActivate.
+            ShowData(True, True, True, True)
+        End If
+        FormActivate()
+        Exit Sub
+
+ErrorHandler:
+        ShowMessage(Err, "Form_Load")
+    End Sub
 End Class

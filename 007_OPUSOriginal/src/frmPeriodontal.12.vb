@@ -493,4 +493,146 @@ errHandler:
 errHandler:
         ShowMessage(Err, "Form_Resize")
     End Sub
+
+    Public Sub FormActivate()
+        Dim intSheetName As String
+        On Error GoTo errHandler
+        ' Only the first activation selects a tab and positions the cursor. Later activations
+        ' reload only when the options were changed.
+        If Not bIsFinishLoading Then
+            If intSelectedIndex <> 0 Then
+                intTabIndex = intSelectedIndex
+                TabStrip1_ClickEvent(TabStrip1.TabPages.Item(intSelectedIndex), New EventArgs)
+            Else
+                intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+                ShowData(True, True, True, True)
+            End If
+            If Me.ParodGraph1.Visible Then
+                Select Case ParodGraph1.RegisterMethod
+                    ' Tooth-by-tooth pocket entry and the perio probe start at the first position.
+                    ' Every other method moves to the next one.
+                    Case ParodGraph.EnumRegisterMethod.opPocketToothByTooth, ParodGraph.EnumRegisterMethod.opPerioProbe
+                        MovePosition(ParodGraph.EnumMove.opFirst, intSheetName)
+                    Case Else
+                        MovePosition(ParodGraph.EnumMove.opNext, intSheetName)
+                End Select
+                ParodGraph1.BringToFront()
+            End If
+        ElseIf bOptions Then            'Database has been changed
+            bOptions = False
+            ' Let "not" show then data is incorrect
+
+            If PerioCol.Count < 1 Then
+                ' With no examinations, NewPerioID is reset to 0 and the view is redrawn without
+                ' resizing.
+                objUOPeriodontal.NewPerioID = 0
+                ShowData(True, False, True, True)
+            Else
+                ShowData()
+            End If
+
+        End If
+
+        If Not PerioCol Is Nothing Then
+            If CBool(PerioCol.MyParodSettings(OPUS.Main.ParodSettings.opShowTextOptions).Value) Then
+                Me.txtSpeech.Visible = True
+                Me.txtSpeech.Text = ""
+            End If
+        End If
+
+        bIsFinishLoading = True
+        PerformanceLogger.Instance.LogPerformance("Display results", "End", "FormActivate")
+        Exit Sub
+errHandler:
+        ShowMessage(Err, "FormActivate")
+    End Sub
+
+    Private Sub frmPeriodontal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.F1 Then
+            ' Opens help topic "129" and skips all other key handling.
+            OPUS.BusinessLogic.Controllers.HelpActivator.ShowHelp(Me, "129")
+            Exit Sub
+        End If
+        If (e.KeyCode = System.Windows.Forms.Keys.Tab) Then
+            ' Tab always reaches the input handler, even when the view is 0. CShort(e.Shift) is -1
+            ' when Shift is held and 0 otherwise.
+            UserInputData(-1, CShort(e.KeyCode), CShort(e.Shift))
+        ElseIf objUOPeriodontal.ParodView And ts0.Enabled And Not e.Control Then
+            ' Pressing Shift alone does nothing, so it does not count as an entry.
+            If e.KeyCode = System.Windows.Forms.Keys.ShiftKey Then
+            ElseIf Not txtSpeechKeyDown(e.KeyCode, e.Shift) And Not Me.rtb.Focused Then
+                UserInputData(-1, CShort(e.KeyCode), CShort(e.Shift))
+                ShowSelectedTooth(strToothName)
+                Me.ParodSetFocus()
+
+            End If
+        ElseIf e.Control And (e.KeyCode = System.Windows.Forms.Keys.S Or e.KeyCode = System.Windows.Forms.Keys.U) Then
+            'Save, Print
+            ControlKeyDown(e.KeyCode, CType(e.Control, System.Windows.Forms.Keys))
+        End If
+        
+    End Sub
+
+    Private Sub ControlKeyDown(ByVal KeyCode As System.Windows.Forms.Keys, ByVal Shift As System.Windows.Forms.Keys)
+        Select Case KeyCode
+            Case System.Windows.Forms.Keys.S 'save
+                Save()
+            Case System.Windows.Forms.Keys.U 'print
+                PrintView()
+        End Select
+    End Sub
+
+    Private Sub frmPeriodontal_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Dim Cancel As Boolean = eventArgs.Cancel
+
+        On Error GoTo errHandler
+
+        ' Lets pending window messages finish before state is torn down.
+        System.Windows.Forms.Application.DoEvents()
+
+        ' Must be set before HandleDirtyData, so that PrepareTabs will not rebuild the tabs while
+        ' the form is closing.
+        bUnloadMe = True
+
+        HandleDirtyData()
+
+        'Unload frmTeeth
+        If tsToothDeep.Checked Then
+            Me.frmTeeth.Close()
+        End If
+
+        Me.tsToothName.Text = Me.strNoToothChoosen
+
+        'Erases the database connection
+        PerioCol.EraseConnection()
+
+        varKeyCode1 = 0
+        strNoToothChoosen = ""
+        strPileGettingWorseColour = ""
+        strImproveColour = ""
+        strToothName = ""
+        strNrChartBackColour = ""
+        strNrChartBackColourCells = ""
+        strNrChartTextColour = ""
+        ' Array.Clear zeroes the elements but keeps the arrays allocated. The string arrays are
+        ' released instead.
+        System.Array.Clear(intCompareData, 0, intCompareData.Length)
+        strCompareData = Nothing
+        varPerioIDDateArray = Nothing
+        System.Array.Clear(intData, 0, intData.Length)
+        strData = Nothing
+
+        Call TabStrip1.TabPages.Clear()
+
+        objPreDef = Nothing
+        PerioCol = Nothing
+
+        Exit Sub
+errHandler:
+        MsgBox(Err.Description & " frmPeriodontal: Form_QueryUnload")
+        Err.Clear()
+        ' Cancel holds the value the event arrived with, so an error during cleanup does not stop
+        ' the form from closing.
+        eventArgs.Cancel = Cancel
+    End Sub
 End Class

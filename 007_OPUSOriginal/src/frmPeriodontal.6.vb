@@ -454,4 +454,132 @@ pErr:
 
         ParodSetFocus()
     End Sub
+
+    ''' <summary>
+    ''' Handles the tab being left where allowed, loads the new examination in the current view, and
+    ''' sets the provider label. The notes are editable only when the examination's notes are not
+    ''' locked.
+    ''' </summary>
+    Private Sub TabStrip1_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TabStrip1.Click
+
+        PerformanceLogger.Instance.FeatureStarted("Periodontic chart - tab", "TabStrip1_ClickEvent")
+
+        On Error GoTo pErr
+
+        Me.Cursor = Cursors.WaitCursor
+
+        ' Until it is reset below, intTabIndex refers to the tab being left, so its unsaved data
+        ' is handled before the new tab is loaded.
+        If Not PreviousTab Is Nothing Then intTabIndex = CShort(PreviousTab.TabIndex)
+
+        If objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opBarChart Then
+
+            ' Unsaved changes are handled only when that examination's notes are not locked. The
+            ' tab text must parse as a date, or CDate raises and the handler jumps to pErr.
+            If Not IsNotesLocked2(CDate(TabStrip1.TabPages(intTabIndex).Text)) Then
+                PerformanceLogger.Instance.LogPerformance("DB select", "Start", "TabStrip1_ClickEvent")
+                HandleDirtyData()
+            End If
+
+            PerformanceLogger.Instance.LogPerformance("Display results", "Start", "TabStrip1_ClickEvent")
+            intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+            lngCurrentPerioIndex = CInt(TabStrip1.TabPages(intTabIndex).Tag)
+            EnableControls((True), clsUOPeriodontal.EnumView.opBarChart)
+            'Use showdata(true,true,true,true) when page is first loaded so that frmteeth doesn't re-calls this sub
+            If bIsFinishLoading = False Then
+                ShowData(True, True, True, True)
+            Else
+                ShowData(False, False, False, True)
+            End If
+
+            ' Row i of varPerioIDDateArray must belong to tab i. Column 2 holds the value passed
+            ' to GetEmployeeNo.
+            tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": [" & GetEmployeeNo(CInt(varPerioIDDateArray(CInt(Me.TabStrip1.SelectedIndex), 2))) & "]"
+
+        ElseIf objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opVisualTeeth Then
+            intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+            ShowData(True, True, True, True)
+            tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": [" & GetEmployeeNo(CInt(varPerioIDDateArray(CInt(Me.TabStrip1.SelectedIndex), 2))) & "]"
+        ElseIf objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opNrChart Then
+            intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+            ShowData(True, True, True, True)
+            tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": [" & GetEmployeeNo(CInt(varPerioIDDateArray(CInt(Me.TabStrip1.SelectedIndex), 2))) & "]"
+        End If
+
+        intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+
+        If bParodNotes = True Then
+
+            If IsNotesLocked2(CDate(TabStrip1.SelectedTab.Text)) = False Then
+                rtb.ReadOnly = False
+                rtb.BackColor = System.Drawing.Color.White
+                cmdGetText.Enabled = True
+            Else
+                rtb.ReadOnly = True
+                ' &H8000000F is the system button-face colour, shown while the notes are
+                ' read-only.
+                rtb.BackColor = ColorTranslator.FromOle(&H8000000F)
+                cmdGetText.Enabled = False
+            End If
+            SetText()
+        End If
+
+        '
+        ' NOW CREATE TOOTH DEEP IF CHECKED
+        '
+        'This is done here because the radio butons for deep tooth is not default!
+        If tsToothDeep.Checked Then
+            ' While the teeth window is minimized, only its caption is updated with the
+            ' examination date.
+            If Me.frmTeeth.WindowState <> FormWindowState.Minimized Then
+                CreateToothDeep()
+            Else
+                Me.frmTeeth.Text = VB6.Format(TabStrip1.TabPages(TabStrip1.SelectedIndex).Text, objUOPeriodontal.GLBDateFormat)
+            End If
+        End If
+
+        'Too avoid flickering indata GUI
+        intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+
+        ParodSetFocus()
+
+        PerformanceLogger.Instance.FeatureEnded("TabStrip1_ClickEvent")
+
+        Exit Sub
+
+pErr:
+        ' Keeps intTabIndex on the current selection even after a failure.
+        intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+        Dim s As String = "TabStrip1_Click"
+        ShowMessage(Err, s)
+    End Sub
+
+    ''' <summary>
+    ''' -1 prints every tab. Otherwise only tabs whose Tag equals lngPerioID are printed, and tabs
+    ''' tagged "-1" are skipped. The selection stays on the last tab loaded.
+    ''' </summary>
+    Public Sub PrintParod(Optional ByRef lngPerioID As Integer = -1)
+        'If PerioID is chosen then that one is printed, default: all are printed
+        Dim i As Short
+
+        With TabStrip1
+
+            For i = 0 To .TabPages.Count - 1
+                If lngPerioID = -1 Then
+                    intTabIndex = i
+                    .SelectedIndex = i
+                    ' Setting SelectedIndex does not raise Click, so the handler is called
+                    ' directly to load the examination before PrintView.
+                    TabStrip1_ClickEvent(.TabPages(i), New System.EventArgs())
+                    PrintView()
+                ElseIf .TabPages(i).Tag <> "-1" And .TabPages(i).Tag = lngPerioID Then
+                    .SelectedIndex = i
+                    TabStrip1_ClickEvent(.TabPages(i), New System.EventArgs())
+                    PrintView()
+                End If
+            Next i
+        End With
+    End Sub
 End Class

@@ -496,4 +496,241 @@ ErrCopyLatestRegistration:
     Private Sub mnuFileCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileCopy.Click, tsCopy.Click
         CopyLatestRegistration()
     End Sub
+
+    ''' <summary>
+    ''' Writes the current examination through PerioCol, creating it when the first tab still holds
+    ''' "-1".
+    ''' </summary>
+    Private Sub SaveData()
+        On Error GoTo ErrSaveData
+        With objUOPeriodontal
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+            If IsPerioNew() = True Then
+                ' Create a new Examination '
+                .NewPerioID = PerioCol.SaveData2(IsPerioNew(), lngCurrentPerioIndex)
+                ' The returned ID replaces the tab's "-1" Tag and becomes the current index, so
+                ' the next save updates instead of inserting again.
+                TabStrip1.TabPages.Item(intTabIndex).Tag = CStr(.NewPerioID)
+                lngCurrentPerioIndex = .NewPerioID
+            Else
+                ' Update the current Examination '
+                PerioCol.SaveData2(IsPerioNew(), lngCurrentPerioIndex)
+            End If
+
+            'Reset Dirty to false for all items of all instances of BPerio.
+            For Each ob As BPerio In PerioCol
+                ' Flags are cleared only after SaveData2 returns. If it raises, the handler runs
+                ' and every item keeps its dirty flag.
+                ob.IsDirty = False
+                For Each o As BTooth In ob
+                    o.IsDirty = False
+                Next o
+            Next ob
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        End With
+        Exit Sub
+ErrSaveData:
+        ShowMessage(Err, "SaveData")
+    End Sub
+
+    Private Sub mnuToolsOptions_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuToolsOptions.Click
+        Dim oFrm As frmPeriodontalOptions
+        Dim strPerioID As String
+        Dim bIsDirty As Boolean
+
+        bOptions = True
+        SetFormOnTopStatus(False)
+        oFrm = New frmPeriodontalOptions
+        oFrm.bOptions = bOptions
+        oFrm.PerioCol = PerioCol
+        ' The bar, numbers and visual-teeth views use the selected tab's registration type. Other
+        ' views use the first item in PerioCol.
+        If objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opBarChart Or objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opNrChart Or objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opVisualTeeth Then
+            strPerioID = TabStrip1.TabPages.Item(TabStrip1.SelectedIndex).Tag
+        Else
+            strPerioID = PerioCol.Item(1).PeriodontalExID
+        End If
+        If PerioCol.Item(strPerioID).PType = PerioCol.EnumRegistrationType.Text Then
+            oFrm.optSurface(0).Checked = True
+        ElseIf PerioCol.Item(strPerioID).PType = PerioCol.EnumRegistrationType.Teeth Then
+            oFrm.optSurface(1).Checked = True
+        Else 'Holdall.EnumRegistrationType.Surface
+            oFrm.optSurface(2).Checked = True
+        End If
+        ' Pending changes are handled first, and the result decides whether the type options stay
+        ' editable.
+        bIsDirty = HandleDirtyData()
+        If objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opBarChart Then
+            ' Registration type and examination depth can be changed only in the bar chart, on an
+            ' unsaved ("-1") registration with no pending changes. Every other view locks them.
+            If bIsDirty = True Or TabStrip1.TabPages.Item(TabStrip1.SelectedIndex).Tag.ToString <> "-1" Then
+                oFrm.fraExamineDeep.Enabled = False
+                oFrm.optSurface(0).Enabled = False
+                oFrm.optSurface(1).Enabled = False
+                oFrm.optSurface(2).Enabled = False
+            End If
+        Else
+            oFrm.fraExamineDeep.Enabled = False
+            oFrm.optSurface(0).Enabled = False
+            oFrm.optSurface(1).Enabled = False
+            oFrm.optSurface(2).Enabled = False
+        End If
+
+        ShowData(True, True, True, True)
+        ' The view is redrawn again only when the dialog ends with OK.
+        If oFrm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+            ShowData(True, True, True, True)
+        End If
+        bOptions = oFrm.bOptions
+        ' Drops the dialog's reference to the shared collection once the dialog is done with it.
+        oFrm.PerioCol = Nothing
+        oFrm = Nothing
+        SetFormOnTopStatus(True)
+    End Sub
+
+    Private Sub tsDeleted_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsDeleted.Click
+        If tsDeleted.Checked = False Then
+            tsDeleted.Checked = True
+            objUOPeriodontal.ShowDeleted = True
+        Else
+            tsDeleted.Checked = False
+            objUOPeriodontal.ShowDeleted = False
+        End If
+        ' Pending changes are dealt with before the tabs are rebuilt under the new filter.
+        HandleDirtyData()
+        Select Case PrepareTabs()
+            Case modPeriodontal.enumPrepareTabs.NR_NO_PERIODONTITIS
+                ShowData(True, False, False, True)
+            ' If the new filter leaves only deleted registrations, the user is told and
+            ' ShowDeleted and the button flip back. The tabs are not prepared again.
+            Case modPeriodontal.enumPrepareTabs.NR_ALL_DELETED
+                MsgBox(UpgradeSupport.LoadResString("parod_252"))
+                If tsDeleted.Checked = False Then
+                    tsDeleted.Checked = True
+                    objUOPeriodontal.ShowDeleted = True
+                Else
+                    tsDeleted.Checked = False
+                    objUOPeriodontal.ShowDeleted = False
+                End If
+        End Select
+    End Sub
+
+    Private Sub tsSaveClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsSaveClose.Click
+        ' Only SaveData runs here, with no reload, because the form closes straight after.
+        SaveData()
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        ' Every close path sets okToClose before calling Close.
+        okToClose = True
+        Close()
+    End Sub
+
+    ''' <summary>
+    ''' Saves, then reloads the registration list so tab Tags and PerioCol match the stored data.
+    ''' </summary>
+    Private Sub Save()
+
+        SaveData()
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+
+        Dim lngToActivate As Integer
+        With objUOPeriodontal
+            PerioCol.GetIDDateEmployeeID3(varPerioIDDateArray, objUOPeriodontal.CustomerID, objUOPeriodontal.EmployeeID, objUOPeriodontal.OnlyShow, 0)
+            ' Once a new examination is stored, the first tab gets its real ID instead of "-1", so
+            ' IsPerioNew turns False.
+            TabStrip1.TabPages(0).Tag = CStr(varPerioIDDateArray(0, 0))
+            ' The tab to the right of the selected one is loaded alongside it. With a single
+            ' registration, or the last tab selected, -1 is passed so nothing extra is loaded.
+            If PerioCol.Count > 1 And TabStrip1.SelectedIndex + 1 < TabStrip1.TabPages.Count Then
+                lngToActivate = TabStrip1.TabPages(TabStrip1.SelectedIndex + 1).Tag
+            Else
+                lngToActivate = "-1"
+            End If
+            PerioCol.GetData(.CustomerID, .EmployeeID, True, CStr(TabStrip1.SelectedTab.Tag), lngToActivate, -1, objUOPeriodontal.ToothSystem)
+
+            'Reset some variables later used
+            OverRideToothStatus()
+
+            SetText()
+        End With
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Close buttons are disabled for the whole save and reload so the form cannot be closed
+    ''' halfway through.
+    ''' </summary>
+    Private Sub mnuFileSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileSave.Click, tsSave.Click
+        tsSaveClose.Enabled = False
+        tsClose.Enabled = False
+        Save()
+        tsClose.Enabled = True
+        tsSaveClose.Enabled = True
+    End Sub
+
+    Private Sub tsBarchart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBarchart.Click
+        ' The view buttons act as a radio group. Clicking the active one unchecks it, and
+        ' ChangeView then gets False for that view.
+        If tsBarchart.Checked = False Then
+            tsBarchart.Checked = True
+            tsLinechart.Checked = False
+            tsNumberschart.Checked = False
+            tsVisualteeth.Checked = False
+            tsToothHistory.Checked = False
+        Else
+            tsBarchart.Checked = False
+        End If
+        ChangeView(tsBarchart.Checked, clsUOPeriodontal.EnumView.opBarChart)
+    End Sub
+
+    Private Sub tsLinechart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsLinechart.Click
+        If tsLinechart.Checked = False Then
+            tsLinechart.Checked = True
+            tsBarchart.Checked = False
+            tsNumberschart.Checked = False
+            tsVisualteeth.Checked = False
+            tsToothHistory.Checked = False
+        Else
+            tsLinechart.Checked = False
+        End If
+        ChangeView(tsLinechart.Checked, clsUOPeriodontal.EnumView.opLineChart)
+    End Sub
+
+    Private Sub tsNumberschart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsNumberschart.Click
+        If tsNumberschart.Checked = False Then
+            tsNumberschart.Checked = True
+            tsBarchart.Checked = False
+            tsLinechart.Checked = False
+            tsVisualteeth.Checked = False
+            tsToothHistory.Checked = False
+        Else
+            tsNumberschart.Checked = False
+        End If
+        ChangeView(tsNumberschart.Checked, clsUOPeriodontal.EnumView.opNrChart)
+    End Sub
+
+    Private Sub tsVisualteeth_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsVisualteeth.Click
+        If tsVisualteeth.Checked = False Then
+            tsVisualteeth.Checked = True
+            tsBarchart.Checked = False
+            tsLinechart.Checked = False
+            tsNumberschart.Checked = False
+            tsToothHistory.Checked = False
+        Else
+            tsVisualteeth.Checked = False
+        End If
+        ChangeView(tsVisualteeth.Checked, clsUOPeriodontal.EnumView.opVisualTeeth)
+    End Sub
+
+    Private Sub tsToothHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsToothHistory.Click
+        If tsToothHistory.Checked = False Then
+            tsToothHistory.Checked = True
+            tsBarchart.Checked = False
+            tsLinechart.Checked = False
+            tsNumberschart.Checked = False
+            tsVisualteeth.Checked = False
+        Else
+            tsToothHistory.Checked = False
+        End If
+        ChangeView(tsToothHistory.Checked, clsUOPeriodontal.EnumView.opToothHistory)
+    End Sub
 End Class

@@ -214,5 +214,115 @@ Partial Friend Class frmPeriodontal
 		End If
 
 	End Sub
+
+	''' <summary>
+	''' Returns True only when changes were found and the user chose to save. It returns False when
+	''' nothing is dirty, when changes are discarded, or on an error.
+	''' </summary>
+	Private Function HandleDirtyData() As Boolean
+		'Purpose : Check if there is any unsaved data
+		'         and ask if we want to discard before reading in new data
+		On Error GoTo Err_Renamed
+		Dim i As Short
+		Dim obj As BPerio
+		Dim m As BPerios
+    Dim iperio As Integer
+    Dim bIsDirty As Boolean
+    m = PerioCol
+    For iperio = 1 To m.Count
+      obj = m.Item(iperio)
+      If obj.IsDirty Then
+        bIsDirty = True
+      Else
+        i = 1
+        ' The tooth items 1 to 32 are checked, and the loop stops at the first dirty one.
+        Do While i <= 32 And bIsDirty = False
+          If obj.Item(i).IsDirty Then
+            bIsDirty = True
+          End If
+          i = i + 1
+        Loop
+      End If
+      obj = Nothing
+      ' One dirty record is enough to ask, so the rest are not scanned.
+      If bIsDirty = True Then Exit For
+    Next iperio
+    m = Nothing
+
+    If bIsDirty = False Then Exit Function
+
+    'Unsaved data
+    SetFormOnTopStatus(False)
+    ' CStr of the result gives its number, so Val compares it with Yes.
+    If Val(CStr(VB.MsgBox(UpgradeSupport.LoadResString("parod_237"), CType(VB.MsgBoxStyle.YesNo + VB.MsgBoxStyle.Question, VB.MsgBoxStyle), Nothing))) = MsgBoxResult.Yes Then
+      SaveData()
+      HandleDirtyData = True
+    Else
+      ' Answering No clears every dirty flag, so the same changes are not asked about again.
+      For Each obj In PerioCol
+        obj.IsDirty = False
+        Dim objTooth As BTooth
+        For Each objTooth In obj
+          objTooth.IsDirty = False
+        Next objTooth
+      Next obj
+    End If
+    SetFormOnTopStatus(True)
+		Exit Function
+Err_Renamed: 
+		ShowMessage(Err, "HandleDirtyData")
+
+	End Function
+
+	Private Sub ChangeView(ByVal bButtonChecked As Boolean, ByVal opEnumView As clsUOPeriodontal.EnumView)
+		On Error GoTo Err_Renamed
+
+		'Purpose : Change to selected view
+		'Input   : bButtonChecked
+		'          or opEnumView
+		'
+		HandleDirtyData()
+
+		objUOPeriodontal.ParodView = opEnumView
+    If bButtonChecked = True Then
+      Select Case opEnumView
+        Case clsUOPeriodontal.EnumView.opLineChart, clsUOPeriodontal.EnumView.opVisualTeeth
+
+          ' Line chart, visual teeth and tooth history show no provider and disable the label.
+          tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": []"
+          tsProvider.Enabled = False
+
+        Case clsUOPeriodontal.EnumView.opNrChart
+
+          tsProvider.Enabled = True
+          ' The row is the selected perio tab and column 2 is passed to GetEmployeeNo. With no tab
+          ' selected or a missing row, the error goes to ShowMessage.
+          tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": [" & GetEmployeeNo(CInt(varPerioIDDateArray(CStr(TabStrip1.SelectedIndex), 2))) & "]"
+        Case clsUOPeriodontal.EnumView.opToothHistory
+
+
+          tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": []"
+          tsProvider.Enabled = False
+
+        Case Else
+
+          tsProvider.Enabled = True
+          tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": [" & GetEmployeeNo(CInt(varPerioIDDateArray(CStr(TabStrip1.SelectedIndex), 2))) & "]"
+      End Select
+
+      EnableControls(bButtonChecked, objUOPeriodontal.ParodView)
+      ShowControls(objUOPeriodontal.ParodView, True)
+      ShowData(True, True, True, True)
+    Else
+      ' When unchecking, only the controls are updated; the data is not redrawn.
+      EnableControls(bButtonChecked, objUOPeriodontal.ParodView)
+      ShowControls(objUOPeriodontal.ParodView, False)
+    End If
+    Exit Sub
+
+Err_Renamed:
+    ShowMessage(Err, "ChangeView")
+
+  End Sub
 End Class
 End Namespace
