@@ -43,27 +43,27 @@ namespace OPUS.DataAccess
             DSItemCode.ItemCodeGroupDataTable dt = new DSItemCode.ItemCodeGroupDataTable();
 		    // Group keys step by 1000, so groups sort apart with room for codes between them. The
 		    // sixth argument is a signed ARGB colour value; -16777216 is 0xFF000000.
-		    dt.AddItemCodeGroupRow(1, 1000, OPUS.General.Functions.GetRightText(Resources.code24100), OPUS.General.Functions.GetLeftText(Resources.code24100), 0, -10496, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(2, 2000, OPUS.General.Functions.GetRightText(Resources.code29801), OPUS.General.Functions.GetLeftText(Resources.code29801), 0, -16777216, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(3, 3000, OPUS.General.Functions.GetRightText(Resources.code24400), OPUS.General.Functions.GetLeftText(Resources.code24400), 0, -65536, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(4, 4000, OPUS.General.Functions.GetRightText(Resources.code29200), OPUS.General.Functions.GetLeftText(Resources.code29200), 0, -2572328, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(5, 5000, OPUS.General.Functions.GetRightText(Resources.code27000), OPUS.General.Functions.GetLeftText(Resources.code27000), 0, -6632142, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(6, 6000, OPUS.General.Functions.GetRightText(Resources.code28100), OPUS.General.Functions.GetLeftText(Resources.code28100), 0, -23296, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(7, 7000, OPUS.General.Functions.GetRightText(Resources.code29400), OPUS.General.Functions.GetLeftText(Resources.code29400), 0, -7278960, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(8, 8000, OPUS.General.Functions.GetRightText(Resources.code25000), OPUS.General.Functions.GetLeftText(Resources.code25000), 0, -16744448, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-            dt.AddItemCodeGroupRow(9, 9000, OPUS.General.Functions.GetRightText(Resources.strRestTreatment), OPUS.General.Functions.GetLeftText(Resources.strRestTreatment), 0, -8355712, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(10, 10000, OPUS.General.Functions.GetRightText(Resources.code26200), OPUS.General.Functions.GetLeftText(Resources.code26200), 0, -16776961, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(11, 11000, OPUS.General.Functions.GetRightText(Resources.code28200), OPUS.General.Functions.GetLeftText(Resources.code28200), 0, -4419697, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(1, 1000, OPUS.General.Functions.GetRightText(Resources.code24100), OPUS.General.Functions.GetLeftText(Resources.code24100), 0, -10496, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(2, 2000, OPUS.General.Functions.GetRightText(Resources.code29801), OPUS.General.Functions.GetLeftText(Resources.code29801), 0, -16777216, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(3, 3000, OPUS.General.Functions.GetRightText(Resources.code24400), OPUS.General.Functions.GetLeftText(Resources.code24400), 0, -65536, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(4, 4000, OPUS.General.Functions.GetRightText(Resources.code29200), OPUS.General.Functions.GetLeftText(Resources.code29200), 0, -2572328, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(5, 5000, OPUS.General.Functions.GetRightText(Resources.code27000), OPUS.General.Functions.GetLeftText(Resources.code27000), 0, -6632142, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(6, 6000, OPUS.General.Functions.GetRightText(Resources.code28100), OPUS.General.Functions.GetLeftText(Resources.code28100), 0, -23296, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(7, 7000, OPUS.General.Functions.GetRightText(Resources.code29400), OPUS.General.Functions.GetLeftText(Resources.code29400), 0, -7278960, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(8, 8000, OPUS.General.Functions.GetRightText(Resources.code25000), OPUS.General.Functions.GetLeftText(Resources.code25000), 0, -16744448, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+            dt.AddItemCodeGroupRow(9, 9000, OPUS.General.Functions.GetRightText(Resources.strRestTreatment), OPUS.General.Functions.GetLeftText(Resources.strRestTreatment), 0, -8355712, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(10, 10000, OPUS.General.Functions.GetRightText(Resources.code26200), OPUS.General.Functions.GetLeftText(Resources.code26200), 0, -16776961, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(11, 11000, OPUS.General.Functions.GetRightText(Resources.code28200), OPUS.General.Functions.GetLeftText(Resources.code28200), 0, -4419697, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
 		    // Groups 12 onward pass zero as the colour value.
-		    dt.AddItemCodeGroupRow(12, 12000, OPUS.General.Functions.GetRightText(Resources.strPrevious), OPUS.General.Functions.GetLeftText(Resources.strPrevious), 0, 0, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(13, 13000, OPUS.General.Functions.GetRightText(Resources.code29000), OPUS.General.Functions.GetLeftText(Resources.code29000), 0, 0, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(14, 14000, OPUS.General.Functions.GetRightText(Resources.ResText_Technician), OPUS.General.Functions.GetLeftText(Resources.ResText_Technician), 0, 0, eItemCodeGroupType.ReasonCreate, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(12, 12000, OPUS.General.Functions.GetRightText(Resources.strPrevious), OPUS.General.Functions.GetLeftText(Resources.strPrevious), 0, 0, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(13, 13000, OPUS.General.Functions.GetRightText(Resources.code29000), OPUS.General.Functions.GetLeftText(Resources.code29000), 0, 0, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(14, 14000, OPUS.General.Functions.GetRightText(Resources.ResText_Technician), OPUS.General.Functions.GetLeftText(Resources.ResText_Technician), 0, 0, eItemCodeGroupType.Treatment, 60, cl, OPUS.Main.OpusBuild.General, 0, 0);
 		    // Groups 15 to 17 start at a later version and build (62/1518, 70/1677, 71/2350), so
 		    // older databases do not get them. Keep these pairs in step with the version that
 		    // introduced each group.
-		    dt.AddItemCodeGroupRow(15, 15000, OPUS.General.Functions.GetRightText(Resources.code12150), OPUS.General.Functions.GetLeftText(Resources.code12150), 0, 0, eItemCodeGroupType.ReasonCreate, 62, 1518, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(16, 16000, OPUS.General.Functions.GetRightText(Resources.code10000), OPUS.General.Functions.GetLeftText(Resources.code10000), 0, 0, eItemCodeGroupType.ReasonCreate, 70, 1677, OPUS.Main.OpusBuild.General, 0, 0);
-		    dt.AddItemCodeGroupRow(17, 17000, OPUS.General.Functions.GetRightText(Resources.strPsychologist), OPUS.General.Functions.GetLeftText(Resources.strPsychologist), 0, 0, eItemCodeGroupType.ReasonCreate, 71, 2350, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(15, 15000, OPUS.General.Functions.GetRightText(Resources.code12150), OPUS.General.Functions.GetLeftText(Resources.code12150), 0, 0, eItemCodeGroupType.Treatment, 62, 1518, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(16, 16000, OPUS.General.Functions.GetRightText(Resources.code10000), OPUS.General.Functions.GetLeftText(Resources.code10000), 0, 0, eItemCodeGroupType.Treatment, 70, 1677, OPUS.Main.OpusBuild.General, 0, 0);
+		    dt.AddItemCodeGroupRow(17, 17000, OPUS.General.Functions.GetRightText(Resources.strPsychologist), OPUS.General.Functions.GetLeftText(Resources.strPsychologist), 0, 0, eItemCodeGroupType.Treatment, 71, 2350, OPUS.Main.OpusBuild.General, 0, 0);
 		    return dt;
         }
     }

@@ -1,6 +1,6 @@
-// Typed seed tables of the predefined data (OpusDBPredef): each table's own columns as the
-// stored procedures and fetchers name them, then the version columns DBModifier leaves out
-// of the insert (AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer).
+// Typed seed tables of the predefined data (OpusDBPredef): an ID column (the row's key where the
+// seed gives no other), each table's own columns as the stored procedures and fetchers name them,
+// then the version columns; DBModifier leaves ID and the version columns out of the insert.
 using System;
 using System.Data;
 
@@ -25,6 +25,7 @@ namespace OPUS.DataAccess
 		{
 			public VATDataTable() : base("VAT")
 			{
+				Columns.Add("ID", typeof(int));
 				Columns.Add("VATID", typeof(int));
 				Columns.Add("VATName", typeof(string));
 				Columns.Add("VATValue", typeof(decimal));
@@ -38,7 +39,7 @@ namespace OPUS.DataAccess
 
 			public DataRow AddVATRow(int VATID, string VATName, decimal VATValue, short AppVer, short DBVer, int OpusBuild, short ExpAppVer, short ExpDBVer)
 			{
-				return Rows.Add(VATID, VATName, VATValue, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
+				return Rows.Add(VATID, VATID, VATName, VATValue, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
 			}
 		}
 	}
@@ -62,6 +63,7 @@ namespace OPUS.DataAccess
 		{
 			public TreatmentColourDataTable() : base("TreatmentColour")
 			{
+				Columns.Add("ID", typeof(int));
 				Columns.Add("TreatmentColourID", typeof(int));
 				Columns.Add("ColourCode", typeof(string));
 				Columns.Add("ColourName", typeof(string));
@@ -76,7 +78,7 @@ namespace OPUS.DataAccess
 
 			public DataRow AddTreatmentColourRow(int TreatmentColourID, string ColourCode, string ColourName, string PrintOutText, short AppVer, short DBVer, int OpusBuild, short ExpAppVer, short ExpDBVer)
 			{
-				return Rows.Add(TreatmentColourID, ColourCode, ColourName, PrintOutText, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
+				return Rows.Add(TreatmentColourID, TreatmentColourID, ColourCode, ColourName, PrintOutText, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
 			}
 		}
 	}
@@ -95,6 +97,7 @@ namespace OPUS.DataAccess
 		{
 			public MeasurementDataTable() : base("Measurement")
 			{
+				Columns.Add("ID", typeof(int));
 				Columns.Add("MeasurementID", typeof(int));
 				Columns.Add("MeasurementName", typeof(string));
 				Columns.Add("AppVer", typeof(short));
@@ -107,7 +110,7 @@ namespace OPUS.DataAccess
 
 			public DataRow AddMeasurementRow(int MeasurementID, string MeasurementName, short AppVer, short DBVer, int OpusBuild, short ExpAppVer, short ExpDBVer)
 			{
-				return Rows.Add(MeasurementID, MeasurementName, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
+				return Rows.Add(MeasurementID, MeasurementID, MeasurementName, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
 			}
 		}
 	}
@@ -131,6 +134,7 @@ namespace OPUS.DataAccess
 		{
 			public STBPatientGroupsDataTable() : base("STBPatientGroups")
 			{
+				Columns.Add("ID", typeof(int));
 				Columns.Add("STBPatientGroupsID", typeof(int));
 				Columns.Add("Code", typeof(string));
 				Columns.Add("Text", typeof(string));
@@ -144,7 +148,7 @@ namespace OPUS.DataAccess
 
 			public DataRow AddSTBPatientGroupsRow(int STBPatientGroupsID, string Code, string Text, short AppVer, short DBVer, int OpusBuild, short ExpAppVer, short ExpDBVer)
 			{
-				return Rows.Add(STBPatientGroupsID, Code, Text, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
+				return Rows.Add(STBPatientGroupsID, STBPatientGroupsID, Code, Text, AppVer, DBVer, OpusBuild, ExpAppVer, ExpDBVer);
 			}
 		}
 	}
@@ -238,8 +242,7 @@ namespace OPUS.DataAccess
 
 	// ItemCode's own columns as the procedures join them (ItemCodeID, ItemCodeGroup_ID) and as
 	// Update1174 (OpusUpdate.2.3) writes them (FullName gets the resource's right text, as the
-	// seed's first text does; ShortName). Only the ItemCode table: the ItemCodeGroup and
-	// TreatmentCode seeds (OpusDBPredef.4/.6) wait for enum members of their own.
+	// seed's first text does; ShortName). ItemCodeGroup and TreatmentCode (OpusDBPredef.4/.6) below.
 	[Serializable]
 	public partial class DSItemCode : DataSet
 	{
@@ -275,6 +278,101 @@ namespace OPUS.DataAccess
 			public DataRow AddItemCodeRow(int ID, int ItemCodeID, int ItemCodeGroup_ID, string FullName, string ShortName, short AppVer, short DBVer, OPUS.Main.OpusBuild OpusBuild, short ExpAppVer, short ExpDBVer)
 			{
 				return Rows.Add(ID, ItemCodeID, ItemCodeGroup_ID, FullName, ShortName, AppVer, DBVer, (int)OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+
+		// ItemCodeGroup's columns as the fetchers read them (ItemCodeGroupID, FullName, ShortName,
+		// ColourInScheduler), its group type (eItemCodeGroupType) in Type as TreatmentCode keeps
+		// its own; the 0 the seed writes before the scheduler colour is named in no file: Colour,
+		// the plain colour beside ColourInScheduler (as EmployeeActor keeps its Colour).
+		[Serializable]
+		public class ItemCodeGroupDataTable : DataTable
+		{
+			public ItemCodeGroupDataTable() : base("ItemCodeGroup")
+			{
+				Columns.Add("ID", typeof(int));
+				Columns.Add("ItemCodeGroupID", typeof(int));
+				Columns.Add("FullName", typeof(string));
+				Columns.Add("ShortName", typeof(string));
+				Columns.Add("Colour", typeof(int));
+				Columns.Add("ColourInScheduler", typeof(int));
+				Columns.Add("Type", typeof(int));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["ItemCodeGroupID"] };
+			}
+
+			public DataRow AddItemCodeGroupRow(int ID, int ItemCodeGroupID, string FullName, string ShortName, int Colour, int ColourInScheduler, OPUS.Main.eItemCodeGroupType Type, short AppVer, short DBVer, OPUS.Main.OpusBuild OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add(ID, ItemCodeGroupID, FullName, ShortName, Colour, ColourInScheduler, (int)Type, AppVer, DBVer, (int)OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+
+		// TreatmentCode's columns as the procedures and Update1174 read them (TreatmentCodeID,
+		// FullName, ShortName, Type: 022's eTreatmentCodeType) and AppliesToArea, the eAppliesToArea
+		// bits OpusConvert.3 tests (1 no area, 2 tooth, 4 surface ...).
+		[Serializable]
+		public class TreatmentCodeDataTable : DataTable
+		{
+			public TreatmentCodeDataTable() : base("TreatmentCode")
+			{
+				Columns.Add("ID", typeof(int));
+				Columns.Add("TreatmentCodeID", typeof(int));
+				Columns.Add("FullName", typeof(string));
+				Columns.Add("ShortName", typeof(string));
+				Columns.Add("AppliesToArea", typeof(int));
+				Columns.Add("Type", typeof(int));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["TreatmentCodeID"] };
+			}
+
+			public DataRow AddTreatmentCodeRow(int ID, int TreatmentCodeID, string FullName, string ShortName, int AppliesToArea, OPUS.Main.eTreatmentCodeType Type, short AppVer, short DBVer, OPUS.Main.OpusBuild OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add(ID, TreatmentCodeID, FullName, ShortName, AppliesToArea, (int)Type, AppVer, DBVer, (int)OpusBuild, ExpAppVer, ExpDBVer);
+			}
+		}
+	}
+
+
+	// PhoneType (dropped at 7.1 build 1886, where its seed expires): the seed's fourth value is
+	// the number the procedures store in Phone.PhoneType_ID (1 work, 2 home, 3 fax, 4 mobile), so
+	// it is the key PhoneTypeID; the resource's left text is the short name, as ItemCode's is.
+	[Serializable]
+	public partial class DSPhoneType : DataSet
+	{
+		public DSPhoneType()
+		{
+			DataSetName = "DSPhoneType";
+			Tables.Add(new PhoneTypeDataTable());
+		}
+
+		[Serializable]
+		public class PhoneTypeDataTable : DataTable
+		{
+			public PhoneTypeDataTable() : base("PhoneType")
+			{
+				Columns.Add("ID", typeof(int));
+				Columns.Add("ShortName", typeof(string));
+				Columns.Add("FullName", typeof(string));
+				Columns.Add("PhoneTypeID", typeof(int));
+				Columns.Add("AppVer", typeof(short));
+				Columns.Add("DBVer", typeof(short));
+				Columns.Add("OpusBuild", typeof(int));
+				Columns.Add("ExpAppVer", typeof(short));
+				Columns.Add("ExpDBVer", typeof(short));
+				PrimaryKey = new[] { Columns["PhoneTypeID"] };
+			}
+
+			public DataRow AddPhoneTypeRow(int ID, string ShortName, string FullName, int PhoneTypeID, short AppVer, short DBVer, OPUS.Main.OpusBuild OpusBuild, short ExpAppVer, short ExpDBVer)
+			{
+				return Rows.Add(ID, ShortName, FullName, PhoneTypeID, AppVer, DBVer, (int)OpusBuild, ExpAppVer, ExpDBVer);
 			}
 		}
 	}
