@@ -1,6 +1,7 @@
 using System;
 using Rallavik.Online.OnlineBooking.Model;
 using Rallavik.Online.OnlineBooking.Specifications;
+using Rallavik.Online.OnlineBooking.TenantCountries;
 using Xunit;
 
 namespace OnlineBooking.Tests
@@ -41,6 +42,18 @@ namespace OnlineBooking.Tests
 
             Assert.Equal(new DateTime(2052, 10, 13), id.BirthDate);
             Assert.Equal("308T", id.ExtraDigits);
+        }
+
+        [Fact]
+        public void An_Icelandic_tenant_checks_the_check_digit_century_and_postal_code()
+        {
+            TenantCountry iceland = TenantCountry.GetCountryBy("is-IS");
+
+            Assert.True(iceland.PersonalNumberValidator.Validate(PersonalIdentification.Parse("120174-3399", "is-IS")));
+            Assert.False(iceland.PersonalNumberValidator.Validate(PersonalIdentification.Parse("120174-3389", "is-IS")));
+            Assert.False(iceland.PersonalNumberValidator.Validate(new PersonalIdentification(new DateTime(1974, 1, 12), "3397")));
+            Assert.True(iceland.PostalCodeValidator.IsValid("101"));
+            Assert.False(iceland.PostalCodeValidator.IsValid("1010"));
         }
     }
 }
