@@ -420,7 +420,7 @@ Partial Public Class Journal
 
     End Sub
 
-    Private Sub mnuChangeBuyersReference_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuChangeBuyersReference_Click(sender As System.Object, e As System.EventArgs) Handles mnuChangeBuyersReference.Click
 
         Dim optinController As New OPUS.BusinessLogic.Controllers.OptinController
         Dim optinIsEnabledInBusiness = optinController.IsOptinEnabledInBELSAVEL(_opusGlobal.ActiveBusiness.ActorID())
@@ -504,5 +504,65 @@ Partial Public Class Journal
             ' The dental forms are refreshed only when the subscription was actually ended.
             OpusGlobal.Instance().DoRefreshDentalForms(Nothing, False, False)
         End If
+    End Sub
+
+    Private Sub mnuSignWithSignpad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSignatureCreate.Click
+
+        Dim signaturedeviceTable As DataSet = (New DataAccess.Main.BusinessFetcher()).GetSignatureDeviceForBusiness(_opusGlobal.ActiveBusiness.ActorID, _opusGlobal.ActiveComputer.ComputerID)
+
+        ' Without a signature device registered for this business and computer, the menu does
+        ' nothing and shows no message.
+        If signaturedeviceTable.Tables(0).Rows.Count = 0 Then
+            Exit Sub
+        End If
+
+        'Hent signaturereader for eieren av Journal og pasient.
+        Dim SignaturDeviceID As Integer = signaturedeviceTable.Tables(0).Rows(0)("SignatureDevice_ID")
+        Dim SignaturDeviceRow As DataRow() = signaturedeviceTable.Tables("SignatureDevice").Select("SignatureDeviceID = " + SignaturDeviceID.ToString() + " ")
+        Dim journalID As Integer = objJr.rs.Fields("ID").Value
+        Dim invoiceID As Integer = objJr.rs.Fields("FaktID").Value
+        Dim patientName As String = _opusGlobal.ActiveCustomer.DisplayedName()
+        ' A Tag of 2 on mnuSignatureCreate selects co-signing.
+        Dim isCoSign As Boolean = (mnuSignatureCreate.Tag = 2)
+        Dim frmPreview As New UI.Main.frmSignaturePreview(SignaturDeviceRow(0), patientName, journalID, invoiceID, isCoSign)
+        frmPreview.ShowDialog()
+
+        'Context menu shows customer selected in frmSignaturePreview if any
+        VelgFraBase(True, False)
+
+    End Sub
+
+    Private Sub mnuChangeEHFReference_Click(sender As System.Object, e As System.EventArgs) Handles mnuChangeEHFReference.Click
+
+        Dim journalID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)
+        Dim annenBetalingID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("AnBetID").Value)
+        Dim annenBetalingKode As Integer
+        Dim faktID As Integer
+        Dim customerID As Integer
+
+        Dim controller As New BusinessLogic.Controllers.SveaFinansController()
+        Dim eHFReference As String = controller.GetEHFReference(journalID, annenBetalingID, faktID, customerID, annenBetalingKode)
+
+        Dim newEHFReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeEHFReference, ProjectResources.frmJournal_mnuChangeEHFReference + ":", eHFReference, Windows.Forms.HorizontalAlignment.Left)
+        ' Blank or unchanged input writes nothing to the invoice or the journal text.
+        If String.IsNullOrWhiteSpace(newEHFReference) OrElse eHFReference = newEHFReference Then
+            Return
+        End If
+
+        Dim invoiceController As New BusinessLogic.Controllers.InvoiceController()
+        invoiceController.UpdateEHFReference(faktID, newEHFReference)
+
+        Dim customerNumber As Integer = _opusGlobal.GetCustomer(customerID).Data.CustomerNumber
+        Dim formattedHon As String = VB6.Format(objJr.rs.Fields("Hon").Value, "Standard")
+
+        Dim ocrLine As String = If(objNet.Utg1 = UtgK.Ledsaga_uten_utgutter, LoadResString(4399), LoadResString(4366))
+        ' The layout is "<ocr text> <customer number>, <currency> <Hon> <EHF label>: <new
+        ' reference>", and it replaces the journal row's text.
+        Dim journalText As String = String.Format("{0} {1}, {2} {3} {4}: {5}", ocrLine, customerNumber, Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound), formattedHon, ProjectResources.FAKTKVIT_EHFReferance, newEHFReference)
+
+        Dim journalController As New BusinessLogic.Controllers.JournalController()
+        journalController.UpdateJournalText(journalID, journalText)
+
+        _opusGlobal.RefreshActiveCustomer(Me)
     End Sub
 End Class

@@ -1,49 +1,11 @@
 Option Strict Off
 Option Explicit On
 ' Left out: Journal's handlers written for the shared EVENTS list that wait, like the members they call, in Journal.Gaps.vb:
-' re-swept s8 (issue 37), the rest came into Journal.Events.vb. These wait for InitNyJrLn (issue 38's frmJrLinje members,
-' see Journal.Gaps.vb) directly or through RefreshAfterNewLine's callers, mnuPrintAll_Click for Norsk.NoPrintAll and
-' modFinsk.FiPrintAll (Norsk.26.Forms.vb, modFinsk.Forms.vb), mnuPrintDKDFG_Click for frmDKDiagnostic.PrintDiagnostic
-' (frmDKDiagnostic.Waiting.vb), mDeletePartInvoice for JOURNAL1.DeletePartialInvoice's chain (JOURNAL1.3.Gaps.vb).
+' re-swept s8 (issue 37), the rest came into Journal.Events.vb. These wait for InitNyJrLn (Journal.Gaps.vb: modPerio.PrintPerio,
+' which s8-clinical2 brings back) directly or through the handlers they call.
 Imports OPUS.Global
 Partial Public Class Journal
     Inherits OPUS.UI.General.frmBase
-
-    ' From Journal.Events.vb; waits for: 'PrintDiagnostic' is not a member of 'frmDKDiagnostic'.
-    ' The row's DKDFG printed (frmDKDiagnostic's print-only button): waits for frmDKDiagnostic.PrintDiagnostic (frmDKDiagnostic.Waiting.vb).
-    Friend Sub mnuPrintDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Click
-        frmDKDiagnostic.DefInstance.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
-        frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
-        frmDKDiagnostic.DefInstance.Show()
-        frmDKDiagnostic.DefInstance.PrintDiagnostic()
-        frmDKDiagnostic.DefInstance.Close()
-        frmDKDiagnostic.DefInstance = Nothing
-    End Sub
-
-    ' From Journal.Events.vb; waits for: 'NoPrintAll' is not a member of 'Norsk'.
-    ' Every invoice of the row's visit (its FaktID), by country: waits for Norsk.NoPrintAll (Norsk.26.Forms.vb) and
-    ' modFinsk.FiPrintAll (modFinsk.Forms.vb); Svensk.SEPrintAll builds.
-    Friend Sub mnuPrintAll_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Click
-        Dim faktID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)
-        Select Case OpusLang
-            Case 0
-                Norsk.NoPrintAll(faktID)
-            Case 1
-                Svensk.SEPrintAll(faktID)
-            Case 3
-                modFinsk.FiPrintAll(faktID)
-        End Select
-    End Sub
-
-    ' From Journal.Events.vb; waits for: 'mnuPrintAll_Click' is not declared. It may be inaccessible due to its protection level.
-    Friend Sub mnuPrintAll_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Popup
-        mnuPrintAll_Click(eventSender, eventArgs)
-    End Sub
-
-    ' From Journal.Events.vb; waits for: 'mnuPrintDKDFG_Click' is not declared. It may be inaccessible due to its protection level.
-    Friend Sub mnuPrintDKDFG_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Popup
-        mnuPrintDKDFG_Click(eventSender, eventArgs)
-    End Sub
 
     ' From Journal.Events.vb; waits for: 'InitNyJrLn' is not declared. It may be inaccessible due to its protection level.
     Friend Sub _mKaries_5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _mKaries_5.Click

@@ -726,4 +726,35 @@ Partial Public Class Journal
     Friend Sub mnuRemittanceHalsonet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRemittanceHalsonet.Click
         ShowRemittanceHalsonet()
     End Sub
+
+    ' The row's DKDFG printed (frmDKDiagnostic's print-only button).
+    Friend Sub mnuPrintDKDFG_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Click
+        frmDKDiagnostic.DefInstance.lngID = DataKonv.IkkeNullTall(objJr.rs.Fields("RefTBID").Value)
+        frmDKDiagnostic.DefInstance.lngJrID = CInt(objJr.rs.Fields("ID").Value)
+        frmDKDiagnostic.DefInstance.Show()
+        frmDKDiagnostic.DefInstance.PrintDiagnostic()
+        frmDKDiagnostic.DefInstance.Close()
+        frmDKDiagnostic.DefInstance = Nothing
+    End Sub
+
+    ' Every invoice of the row's visit (its FaktID), by country.
+    Friend Sub mnuPrintAll_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Click
+        Dim faktID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("FaktID").Value)
+        Select Case OpusLang
+            Case 0
+                Norsk.NoPrintAll(faktID)
+            Case 1
+                Svensk.SEPrintAll(faktID)
+            Case 3
+                modFinsk.FiPrintAll(faktID)
+        End Select
+    End Sub
+
+    Friend Sub mnuPrintAll_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintAll.Popup
+        mnuPrintAll_Click(eventSender, eventArgs)
+    End Sub
+
+    Friend Sub mnuPrintDKDFG_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrintDKDFG.Popup
+        mnuPrintDKDFG_Click(eventSender, eventArgs)
+    End Sub
 End Class

@@ -1,13 +1,10 @@
 Option Strict Off
 Option Explicit On
 ' Left out: Journal members moved unchanged out of their pieces; each waits for what its comment names.
-' Re-swept s8 (issue 37; the rest came back into their pieces). Most wait for InitNyJrLn (the new journal line, below), which
-' waits for issue 38's part of frmJrLinje: its LoadForm and Lagre (frmJrLinje.Waiting.vb), the private Tn it sets, and
-' IsCombiSelectionSurfaceAndRoot, AddComboBoxToothItem, ExaminationFormType, PrintKelaSV3 (issue 38 writes them), then for
-' 032's EArchiveFunctions (left out of 032: another version's Finnish e-archive model of 050, about 40 members) and PrintPerio;
-' the others for 032 pieces left out (frmSignaturePreview: no Florentis stand-in; PersonalServiceHelper: the PRIVILIX
-' register), the edition code UtgK and the STB contract row
-' CreateSeDentalCareContractSTBRecord(pid, type, aid), which stand nowhere.
+' Re-swept s8 (issue 37; the rest came back into their pieces). Most wait for InitNyJrLn (the new journal line, below),
+' which waits for modPerio.PrintPerio (s8-clinical2 brings the perio prints back); cmdSFM_Click for 032's
+' PersonalServiceHelper (left out of 032: the PRIVILIX register), mnuShowXML_Click for the FK answer
+' (DentalWebService.GetSeFKResponseMessageByID).
 Imports ADODB
 Imports ActiveReports
 Imports ActiveReports.Chart
@@ -971,68 +968,6 @@ Partial Public Class Journal
         BusinessLogic.PerformanceLogger.Instance.FeatureEnded("InitNyJrLn")
     End Sub
 
-    ' From Journal.20.vb; waits for: Type 'UI.Main.frmSignaturePreview' is not defined.
-    Private Sub mnuSignWithSignpad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-        Dim signaturedeviceTable As DataSet = (New DataAccess.Main.BusinessFetcher()).GetSignatureDeviceForBusiness(_opusGlobal.ActiveBusiness.ActorID, _opusGlobal.ActiveComputer.ComputerID)
-
-        ' Without a signature device registered for this business and computer, the menu does
-        ' nothing and shows no message.
-        If signaturedeviceTable.Tables(0).Rows.Count = 0 Then
-            Exit Sub
-        End If
-
-        'Hent signaturereader for eieren av Journal og pasient.
-        Dim SignaturDeviceID As Integer = signaturedeviceTable.Tables(0).Rows(0)("SignatureDevice_ID")
-        Dim SignaturDeviceRow As DataRow() = signaturedeviceTable.Tables("SignatureDevice").Select("SignatureDeviceID = " + SignaturDeviceID.ToString() + " ")
-        Dim journalID As Integer = objJr.rs.Fields("ID").Value
-        Dim invoiceID As Integer = objJr.rs.Fields("FaktID").Value
-        Dim patientName As String = _opusGlobal.ActiveCustomer.DisplayedName()
-        ' A Tag of 2 on mnuSignatureCreate selects co-signing.
-        Dim isCoSign As Boolean = (mnuSignatureCreate.Tag = 2)
-        Dim frmPreview As New UI.Main.frmSignaturePreview(SignaturDeviceRow(0), patientName, journalID, invoiceID, isCoSign)
-        frmPreview.ShowDialog()
-
-        'Context menu shows customer selected in frmSignaturePreview if any
-        VelgFraBase(True, False)
-
-    End Sub
-
-    ' From Journal.20.vb; waits for: 'UtgK' is not declared. It may be inaccessible due to its protection level.
-    Private Sub mnuChangeEHFReference_Click(sender As System.Object, e As System.EventArgs)
-
-        Dim journalID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("ID").Value)
-        Dim annenBetalingID As Integer = DataKonv.IkkeNullTall(objJr.rs.Fields("AnBetID").Value)
-        Dim annenBetalingKode As Integer
-        Dim faktID As Integer
-        Dim customerID As Integer
-
-        Dim controller As New BusinessLogic.Controllers.SveaFinansController()
-        Dim eHFReference As String = controller.GetEHFReference(journalID, annenBetalingID, faktID, customerID, annenBetalingKode)
-
-        Dim newEHFReference = UserMessage.InputBox(Me, ProjectResources.frmJournal_mnuChangeEHFReference, ProjectResources.frmJournal_mnuChangeEHFReference + ":", eHFReference, Windows.Forms.HorizontalAlignment.Left)
-        ' Blank or unchanged input writes nothing to the invoice or the journal text.
-        If String.IsNullOrWhiteSpace(newEHFReference) OrElse eHFReference = newEHFReference Then
-            Return
-        End If
-
-        Dim invoiceController As New BusinessLogic.Controllers.InvoiceController()
-        invoiceController.UpdateEHFReference(faktID, newEHFReference)
-
-        Dim customerNumber As Integer = _opusGlobal.GetCustomer(customerID).Data.CustomerNumber
-        Dim formattedHon As String = VB6.Format(objJr.rs.Fields("Hon").Value, "Standard")
-
-        Dim ocrLine As String = If(objNet.Utg1 = UtgK.Ledsaga_uten_utgutter, LoadResString(4399), LoadResString(4366))
-        ' The layout is "<ocr text> <customer number>, <currency> <Hon> <EHF label>: <new
-        ' reference>", and it replaces the journal row's text.
-        Dim journalText As String = String.Format("{0} {1}, {2} {3} {4}: {5}", ocrLine, customerNumber, Utils.GetCurrencyString(Utils.TypeOfCoin.OpusCurrencyPound), formattedHon, ProjectResources.FAKTKVIT_EHFReferance, newEHFReference)
-
-        Dim journalController As New BusinessLogic.Controllers.JournalController()
-        journalController.UpdateJournalText(journalID, journalText)
-
-        _opusGlobal.RefreshActiveCustomer(Me)
-    End Sub
-
     ' From Journal.20.vb; waits for: 'PersonalServiceHelper' is not declared. It may be inaccessible due to its protection level.
     Private Sub cmdSFM_Click(sender As System.Object, e As System.EventArgs)
         ' When the personal service data needs updating, the patient is reopened instead, and SFM
@@ -1065,48 +1000,6 @@ Partial Public Class Journal
 		f.strXML = strXML
 		f.Show()
 	End Sub
-
-    ' From JournalProcedures.vb; waits for: Too many arguments to 'Private Sub CreateSeDentalCareContractSTBRecord(sender As Object, e As EventArgs)'.
-    ''' <summary>
-    ''' Finds the journal row whose ID is in the clicked menu item's Tag and creates a dental care
-    ''' contract record for the current patient from that row's AID.
-    ''' </summary>
-    Private Sub CreateSeDentalCareContractSTBRecord(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-
-        Try
-
-            Dim mnu As MenuItem = sender
-
-            ' ADO Find searches forward from the current row, so the cursor is moved to the first
-            ' row before searching. On an empty recordset both MoveFirst and Find are skipped.
-            If Not (objJr.rs.EOF And objJr.rs.BOF) Then
-                objJr.rs.MoveFirst()
-                objJr.rs.Find("ID=" & CInt(mnu.Tag))
-            End If
-
-            ' EOF here covers two cases: an empty recordset, and a Find that matched no row with
-            ' the ID from the menu item's Tag. The error is shown in either case.
-            If objJr.rs.EOF Then
-                Call OPUS.UI.General.UserMessage.ShowError(Me, LoadResString(4090))
-                Exit Sub
-            End If
-
-            ' GLBPID supplies the patient. Both the entitlement type and the state-aid value come
-            ' from the same AID field of the found row.
-            Dim NewPid As Integer = GLBPID
-            Dim NewentitlementType As Integer = Svensk.GetSeDentalCareContractID(CInt(objJr.rs.Fields("AID").Value))
-            Dim NewPersonEntitledToCareStateAid As Integer = CInt(objJr.rs.Fields("AID").Value)
-
-            Call CreateSeDentalCareContractSTBRecord(NewPid, NewentitlementType, NewPersonEntitledToCareStateAid)
-
-        Catch ex As Exception
-
-            Call ErrMod.VisErr(Me, ex, "Journal.CreateDentalCareContractSTBRecord")
-
-        End Try
-
-    End Sub
 
     ' From Journal.16.vb; waits for: Too many arguments to 'Private Sub InitNyJrLn(HovedKode As Short, TilleggsKode As Short,
     ''' <summary>

@@ -436,8 +436,9 @@ Partial Public Class Journal
     End Function
 
     ''' <summary>
-    ''' The HELFO popup of the settle button: an item for a dentist (Tag "1|BID|line types" settles, "2|..." claims)
-    ''' opens the Norwegian claim for that dentist's lines; the kind items open the application (Søknad, Tillegg) or the
+    ''' The HELFO popup of the settle button: an item for a dentist (Tag "1|BID|line types" settles directly, "2|..."
+    ''' claims) starts the Norwegian settlement of that dentist's lines of the patient at this clinic, one claim window per
+    ''' insurance year (Norsk.HelfoStartOppgjorRegning); the kind items open the application (Søknad, Tillegg) or the
     ''' claim window settling directly (Oppgjør, Deloppgjør) or claiming (Regning, Delregning).
     ''' </summary>
     Private Sub HelfoItem_Clicked(ByVal sender As Object, ByVal e As EventArgs)
@@ -446,11 +447,7 @@ Partial Public Class Journal
         Dim tag As String = CStr(If(item.Tag, ""))
         If tag <> "" Then
             Dim parts As String() = tag.Split("|"c)
-            Using frm As New frmNOTrygdRegning
-                frm.DirekteOppgjor = (parts(0) = "1")
-                frm.BID = CLng(Val(parts(1)))
-                frm.ShowDialog(Me)
-            End Using
+            Norsk.HelfoStartOppgjorRegning(parts(0) = "1", GLBPID, pubCID, CLng(Val(parts(1))), CType(CInt(Val(parts(2))), Norsk.LinjeTyper))
         Else
             Select Case item.Name
                 Case "mnuHelfoSoknad", "mnuHelfoSoknadTillegg"

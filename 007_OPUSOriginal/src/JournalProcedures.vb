@@ -502,4 +502,45 @@ Partial Public Class Journal
     Private Sub mnuNav0807_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNav0807.Click
         Call Norsk.StartNAV0807(0, 2019)
     End Sub
+
+    ''' <summary>
+    ''' Finds the journal row whose ID is in the clicked menu item's Tag and creates a dental care
+    ''' contract record for the current patient from that row's AID.
+    ''' </summary>
+    Private Sub CreateSeDentalCareContractSTBRecord(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+
+        Try
+
+            Dim mnu As MenuItem = sender
+
+            ' ADO Find searches forward from the current row, so the cursor is moved to the first
+            ' row before searching. On an empty recordset both MoveFirst and Find are skipped.
+            If Not (objJr.rs.EOF And objJr.rs.BOF) Then
+                objJr.rs.MoveFirst()
+                objJr.rs.Find("ID=" & CInt(mnu.Tag))
+            End If
+
+            ' EOF here covers two cases: an empty recordset, and a Find that matched no row with
+            ' the ID from the menu item's Tag. The error is shown in either case.
+            If objJr.rs.EOF Then
+                Call OPUS.UI.General.UserMessage.ShowError(Me, LoadResString(4090))
+                Exit Sub
+            End If
+
+            ' GLBPID supplies the patient. Both the entitlement type and the state-aid value come
+            ' from the same AID field of the found row.
+            Dim NewPid As Integer = GLBPID
+            Dim NewentitlementType As Integer = Svensk.GetSeDentalCareContractID(CInt(objJr.rs.Fields("AID").Value))
+            Dim NewPersonEntitledToCareStateAid As Integer = CInt(objJr.rs.Fields("AID").Value)
+
+            Call CreateSeDentalCareContractSTBRecord(NewPid, NewentitlementType, NewPersonEntitledToCareStateAid)
+
+        Catch ex As Exception
+
+            Call ErrMod.VisErr(Me, ex, "Journal.CreateDentalCareContractSTBRecord")
+
+        End Try
+
+    End Sub
 End Class

@@ -42,7 +42,7 @@ Partial Public Class frmJrLinje
     Private _opusSetting As New OPUS.Global.OpusSetting(False)
     Private _insuranceSystem As Integer = 0
     Private _seTvr2008ConditionsText As String = ""
-    Private Tn As Integer = 0
+    Friend Tn As Integer = 0
 
     Public BuildText As Boolean = False
 

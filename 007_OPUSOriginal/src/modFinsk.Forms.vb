@@ -3,6 +3,7 @@ Option Explicit On
 ' Left out: members moved unchanged out of modFinsk.vb; they wait for the forms/reports Journal, Sv127Report, rptFDoctorCertificate, rptFDoctorCertificate2, rptFiKelaSV126, rptFiKelaSV126_1015, rptFiKelaSV127, rptFiKelaSV127_0117, rptFiKelaSV3SHS, rptFiKelaSV3SHS_1015 (issues 14, 15); members of left-out code clsKelaTVR.PrintKela (clsKelaTVR.Forms.vb), CreateFinnishSSN, FromDateToUseKelaReportVersion0117, FromDateToUseKelaReportVersion1015, PrintInvoice, PrintReport, SettX, modFinsk; what stands nowhere: Day, EArchiveFunctions, rptFiSV3_1015.
 ' Re-checked s6-e4 (clsKelaTVR.PrintKela builds now, and with it FIKelaPrintAll and PrintFDoctorCert): SetEArchiveFinlandData waits for 032's EArchiveFunctions, AddSV3_1015_SecondPage for Patient.PhoneMobile, FiPrintAll for PrintInvoice.
 ' Re-checked s7-T (with today's forms in): 3 wait, none compiles yet; first errors: SetEArchiveFinlandData: BC30002 Type 'EArchiveFunctions' is not defined; AddSV3_1015_SecondPage: BC30456 'PhoneMobile' is not a member of 'Patient'; FiPrintAll: BC30451 'PrintInvoice' is not declared.
+' s8-journal2: FiPrintAll is back in modFinsk.vb (PrintInvoice builds); SetEArchiveFinlandData compiles now (032's EArchiveFunctions builds) but nothing in the build calls it; AddSV3_1015_SecondPage waits for Patient.PhoneMobile.
 Imports ADODB
 Imports DataDynamics.ActiveReports
 Imports Rallavik.UI.ExtendedTreeView
@@ -59,55 +60,5 @@ Partial Module modFinsk
         subReportSVCard.NumberOfPages = 2
 
         rptFiSV3_1015.SetSubReport(subReportSVCard)
-    End Sub
-    ''' <summary>
-    ''' Finds other rows sharing anbetid and RID with the non-22000 rows of this invoice, and prints
-    ''' invoice and receipt for those that belong to an invoice. Rows that belong to a payment ('B')
-    ''' are read but not printed.
-    ''' </summary>
-    Sub FiPrintAll(ByVal lngFaktID As Integer)
-        Dim lngRID As Integer
-        Dim lngBID As Integer
-        Dim sSQL As String
-        Dim rs As Recordset
-        Dim lngPayID As Integer
-        Dim lngCID As Integer
-        Dim lngKelaID As Integer
-        Dim strMsg As String
-        Dim blnConnectionWasOpen As Boolean
-        Dim dblActPayedHon As Double
-        Dim ADOTempCon As ADODB.Connection
-        On Error GoTo ErrHandler
-        lngCID = pubCID
-
-
-        sSQL = "(Select 'F' as Prefix,JPas.FaktID as TempID, JPas.PID,JOS.hon from Journal as JOS " & _
-                "inner join journal as JPas on JOS.anbetid = JPas.anbetid AND JOS.RID = JPas.RID " & _
-                "where JOS.Kode <> 22000 And JOS.FaktID = " & lngFaktID & " and JOS.id <> JPas.id and not JPas.FaktID is null) " & _
-                "Union (Select 'B' as Prefix, JPas.BetID as TempID, JPas.PID,JOS.Hon from Journal as JOS " & _
-                "inner join journal as JPas on JOS.anbetid = JPas.anbetid AND JOS.RID = JPas.RID " & _
-                "where JOS.Kode <> 22000 And JOS.FaktID = " & lngFaktID & " and JOS.id <> JPas.id and not JPas.BetID is Null) order by TempID"
-        rs = New Recordset
-        rs.CursorLocation = CursorLocationEnum.adUseClient
-        rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-
-        Do While Not rs.EOF
-            If rs.Fields("Prefix").Value = "F" Then
-                ' PrintInvoice is given prnFaktId, so the shared value changes on every printed
-                ' row.
-                prnFaktId = rs.Fields("TempID").Value
-
-                PrintInvoice(prnFaktId, EnumInvoiceType.InvoiceAndReceipt, EnumPaymentType.opEnumOther, Nothing, 0, Nothing)
-            End If
-
-            rs.MoveNext()
-        Loop
-
-        rs.Close()
-        rs = Nothing
-        Exit Sub
-ErrHandler:
-        ErrMod.VisErr("FiPrintAll")
-        Err.Clear()
     End Sub
 End Module

@@ -1941,4 +1941,54 @@ ErrHandler:
         Err.Clear()
     End Sub
 
+    ''' <summary>
+    ''' Finds other rows sharing anbetid and RID with the non-22000 rows of this invoice, and prints
+    ''' invoice and receipt for those that belong to an invoice. Rows that belong to a payment ('B')
+    ''' are read but not printed.
+    ''' </summary>
+    Sub FiPrintAll(ByVal lngFaktID As Integer)
+        Dim lngRID As Integer
+        Dim lngBID As Integer
+        Dim sSQL As String
+        Dim rs As Recordset
+        Dim lngPayID As Integer
+        Dim lngCID As Integer
+        Dim lngKelaID As Integer
+        Dim strMsg As String
+        Dim blnConnectionWasOpen As Boolean
+        Dim dblActPayedHon As Double
+        Dim ADOTempCon As ADODB.Connection
+        On Error GoTo ErrHandler
+        lngCID = pubCID
+
+
+        sSQL = "(Select 'F' as Prefix,JPas.FaktID as TempID, JPas.PID,JOS.hon from Journal as JOS " & _
+                "inner join journal as JPas on JOS.anbetid = JPas.anbetid AND JOS.RID = JPas.RID " & _
+                "where JOS.Kode <> 22000 And JOS.FaktID = " & lngFaktID & " and JOS.id <> JPas.id and not JPas.FaktID is null) " & _
+                "Union (Select 'B' as Prefix, JPas.BetID as TempID, JPas.PID,JOS.Hon from Journal as JOS " & _
+                "inner join journal as JPas on JOS.anbetid = JPas.anbetid AND JOS.RID = JPas.RID " & _
+                "where JOS.Kode <> 22000 And JOS.FaktID = " & lngFaktID & " and JOS.id <> JPas.id and not JPas.BetID is Null) order by TempID"
+        rs = New Recordset
+        rs.CursorLocation = CursorLocationEnum.adUseClient
+        rs.Open(sSQL, AdoCon, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
+
+        Do While Not rs.EOF
+            If rs.Fields("Prefix").Value = "F" Then
+                ' PrintInvoice is given prnFaktId, so the shared value changes on every printed
+                ' row.
+                prnFaktId = rs.Fields("TempID").Value
+
+                PrintInvoice(prnFaktId, EnumInvoiceType.InvoiceAndReceipt, EnumPaymentType.opEnumOther, Nothing, 0, Nothing)
+            End If
+
+            rs.MoveNext()
+        Loop
+
+        rs.Close()
+        rs = Nothing
+        Exit Sub
+ErrHandler:
+        ErrMod.VisErr("FiPrintAll")
+        Err.Clear()
+    End Sub
 End Module
