@@ -300,4 +300,286 @@ pErr:
         Dim s As String = "ShowNumbersChart"
         ShowMessage(Err, s)
     End Sub
+
+    ''' <summary>
+    ''' Puts the selected tooth's name and its value for the current examination type in the toolbar
+    ''' label. An empty name shows strNoToothChoosen instead.
+    ''' </summary>
+    Private Sub ShowSelectedTooth(ByVal strToothName As String)
+
+        On Error GoTo pErr
+
+        Dim Surface As Short
+        Dim strValue As String
+        Dim strAIV1 As String
+        Dim strAIV2 As String
+        Dim UDChart As String
+        Dim objPerio As BPerio
+
+
+        If Len(strToothName) > 0 Then
+            ' With tooth number 0, strValue is never set and the label shows the name followed by
+            ' "[]".
+            If ParodGraph1.intCurrentToothNumber <> 0 Then
+                UDChart = CStr(Me.TabStrip1.SelectedTab.Tag) 'Gets current ParodId
+
+                objPerio = PerioCol.Item(UDChart)
+
+                Select Case ParodGraph1.intExamineType
+
+                    Case ParodGraph.EnumExamine.opExPLI
+                        strValue = objPerio.PLI(ParodGraph1.intCurrentPLIGIPos)
+                    Case ParodGraph.EnumExamine.opExGI
+                        strValue = objPerio.GI(ParodGraph1.intCurrentPLIGIPos)
+                    Case ParodGraph.EnumExamine.opExInv
+                        Select Case objPerio.Inv(ParodGraph1.intCurrentToothNumber)
+                            Case "3"
+                                strValue = "III"
+                            Case "2"
+                                strValue = "II"
+                            Case "1"
+                                strValue = "I"
+                            Case Else
+                                strValue = ""
+                        End Select
+                    Case ParodGraph.EnumExamine.opExAdvInv
+                        ' And binds tighter than Or. AdvInv1 is read for cell 1 on any row, and
+                        ' for cell 2 only on row 4. Every other position reads AdvInv2.
+                        If ParodGraph1.intCurrentToothCell = 1 Or ParodGraph1.intCurrentToothCell = 2 And ParodGraph1.intCurrentToothRow = 4 Then
+                            strAIV1 = objPerio.AdvInv1(ParodGraph1.intCurrentToothNumber)
+                            Select Case strAIV1
+                                Case "3"
+                                    strValue = "III"
+                                Case "2"
+                                    strValue = "II"
+                                Case "1"
+                                    strValue = "I"
+                                Case Else
+                                    strValue = ""
+                            End Select
+                        Else
+                            strAIV2 = objPerio.AdvInv2(ParodGraph1.intCurrentToothNumber)
+                            Select Case strAIV2
+                                Case "3"
+                                    strValue = "III"
+                                Case "2"
+                                    strValue = "II"
+                                Case "1"
+                                    strValue = "I"
+                                Case Else
+                                    strValue = ""
+                            End Select
+                        End If
+                    Case ParodGraph.EnumExamine.opExMob
+                        strValue = objPerio.Item(CStr(ParodGraph1.intCurrentToothNumber)).Mob
+                    Case ParodGraph.EnumExamine.opExSubCalculus
+                        If objPerio.Item(CStr(ParodGraph1.intCurrentToothNumber)).SubCalculus Then
+                            strValue = UpgradeSupport.LoadResString("parod_265") '"Ja"
+                        Else
+                            strValue = UpgradeSupport.LoadResString("parod_266") '"Nej"
+                        End If
+                    Case ParodGraph.EnumExamine.opExSupraCalculus
+                        If objPerio.Item(CStr(ParodGraph1.intCurrentToothNumber)).SupraCalculus Then
+                            strValue = UpgradeSupport.LoadResString("parod_265") '"Ja"
+                        Else
+                            strValue = UpgradeSupport.LoadResString("parod_266") '"Nej"
+                        End If
+                    Case Else
+                        Surface = GetSurface(CType(ParodGraph1.intExamineType, frmPeriodontal.EnumExamine), ParodGraph1.intCurrentToothCell, ParodGraph1.intCurrentToothRow, ParodGraph1.intCurrentToothNumber, ParodGraph1.TypeOfRegistration)
+
+                        With objPerio.Item(CStr(ParodGraph1.intCurrentToothNumber))
+                            Select Case ParodGraph1.intExamineType
+                                Case ParodGraph.EnumExamine.opExPocket
+                                    strValue = .Pocket(VB.Val(CStr(Surface)))
+                                Case ParodGraph.EnumExamine.opExPlaque
+                                    strValue = .Plaque(VB.Val(CStr(Surface)))
+                                Case ParodGraph.EnumExamine.opExRet
+                                    strValue = .Ret(VB.Val(CStr(Surface)))
+                                Case ParodGraph.EnumExamine.opExSuppuration
+                                    If .Suppuration(VB.Val(CStr(Surface))) = "1" Then
+                                        strValue = UpgradeSupport.LoadResString("parod_265") '"Ja"
+                                    Else
+                                        strValue = UpgradeSupport.LoadResString("parod_266") '"Nej"
+                                    End If
+                                Case ParodGraph.EnumExamine.opExBleeding
+                                    strValue = .Bleeding(VB.Val(CStr(Surface)))
+                            End Select
+                        End With
+                End Select
+                objPerio = Nothing
+
+                ' These types are shown as read. All other types, including suppuration, pass
+                ' through ConvValFromDB.
+                Select Case ParodGraph1.intExamineType
+                    Case ParodGraph.EnumExamine.opExTooth, ParodGraph.EnumExamine.opExInv, ParodGraph.EnumExamine.opExAdvInv, ParodGraph.EnumExamine.opExMob, ParodGraph.EnumExamine.opExSubCalculus, ParodGraph.EnumExamine.opExSupraCalculus, ParodGraph.EnumExamine.opExPLI, ParodGraph.EnumExamine.opExGI
+                    Case Else
+                        strValue = PerioCol.ConvValFromDB(strValue)
+                End Select
+            End If
+            tsToothName.Text = strToothName & " [" & strValue & "]"
+        Else
+            tsToothName.Text = strNoToothChoosen
+        End If
+
+        Exit Sub
+
+pErr:
+        Dim s As String = "ShowSelectedTooth"
+        ShowMessage(Err, s)
+    End Sub
+
+    ''' <summary>
+    ''' On Error Resume Next means any error raised while redrawing is ignored.
+    ''' </summary>
+    Private Sub VScroll1_Change(ByVal newScrollValue As Integer)
+        'Up    = 0
+        'Down  = 1
+        On Error Resume Next
+
+        ' 0 selects the upper jaw and any other value the lower. Nothing is redrawn if that jaw is
+        ' already shown.
+        If newScrollValue = 0 Then
+
+            If ParodGraph1.UpperJaw Then Exit Sub
+
+            ParodGraph1.UpperJaw = True
+        Else
+
+            If ParodGraph1.UpperJaw = False Then Exit Sub
+
+            ParodGraph1.UpperJaw = False
+        End If
+
+        ShowData(False, True, True, False)
+
+        ParodSetFocus()
+    End Sub
+
+    ''' <summary>
+    ''' Handles the tab being left where allowed, loads the new examination in the current view, and
+    ''' sets the provider label. The notes are editable only when the examination's notes are not
+    ''' locked.
+    ''' </summary>
+    Private Sub TabStrip1_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TabStrip1.Click
+
+        PerformanceLogger.Instance.FeatureStarted("Periodontic chart - tab", "TabStrip1_ClickEvent")
+
+        On Error GoTo pErr
+
+        Me.Cursor = Cursors.WaitCursor
+
+        ' Until it is reset below, intTabIndex refers to the tab being left, so its unsaved data
+        ' is handled before the new tab is loaded.
+        If Not PreviousTab Is Nothing Then intTabIndex = CShort(PreviousTab.TabIndex)
+
+        If objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opBarChart Then
+
+            ' Unsaved changes are handled only when that examination's notes are not locked. The
+            ' tab text must parse as a date, or CDate raises and the handler jumps to pErr.
+            If Not IsNotesLocked2(CDate(TabStrip1.TabPages(intTabIndex).Text)) Then
+                PerformanceLogger.Instance.LogPerformance("DB select", "Start", "TabStrip1_ClickEvent")
+                HandleDirtyData()
+            End If
+
+            PerformanceLogger.Instance.LogPerformance("Display results", "Start", "TabStrip1_ClickEvent")
+            intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+            lngCurrentPerioIndex = CInt(TabStrip1.TabPages(intTabIndex).Tag)
+            EnableControls((True), clsUOPeriodontal.EnumView.opBarChart)
+            'Use showdata(true,true,true,true) when page is first loaded so that frmteeth doesn't re-calls this sub
+            If bIsFinishLoading = False Then
+                ShowData(True, True, True, True)
+            Else
+                ShowData(False, False, False, True)
+            End If
+
+            ' Row i of varPerioIDDateArray must belong to tab i. Column 2 holds the value passed
+            ' to GetEmployeeNo.
+            tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": [" & GetEmployeeNo(CInt(varPerioIDDateArray(CInt(Me.TabStrip1.SelectedIndex), 2))) & "]"
+
+        ElseIf objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opVisualTeeth Then
+            intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+            ShowData(True, True, True, True)
+            tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": [" & GetEmployeeNo(CInt(varPerioIDDateArray(CInt(Me.TabStrip1.SelectedIndex), 2))) & "]"
+        ElseIf objUOPeriodontal.ParodView = clsUOPeriodontal.EnumView.opNrChart Then
+            intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+            ShowData(True, True, True, True)
+            tsProvider.Text = UpgradeSupport.LoadResString("parod_244") & ": [" & GetEmployeeNo(CInt(varPerioIDDateArray(CInt(Me.TabStrip1.SelectedIndex), 2))) & "]"
+        End If
+
+        intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+
+        If bParodNotes = True Then
+
+            If IsNotesLocked2(CDate(TabStrip1.SelectedTab.Text)) = False Then
+                rtb.ReadOnly = False
+                rtb.BackColor = System.Drawing.Color.White
+                cmdGetText.Enabled = True
+            Else
+                rtb.ReadOnly = True
+                ' &H8000000F is the system button-face colour, shown while the notes are
+                ' read-only.
+                rtb.BackColor = ColorTranslator.FromOle(&H8000000F)
+                cmdGetText.Enabled = False
+            End If
+            SetText()
+        End If
+
+        '
+        ' NOW CREATE TOOTH DEEP IF CHECKED
+        '
+        'This is done here because the radio butons for deep tooth is not default!
+        If tsToothDeep.Checked Then
+            ' While the teeth window is minimized, only its caption is updated with the
+            ' examination date.
+            If Me.frmTeeth.WindowState <> FormWindowState.Minimized Then
+                CreateToothDeep()
+            Else
+                Me.frmTeeth.Text = VB6.Format(TabStrip1.TabPages(TabStrip1.SelectedIndex).Text, objUOPeriodontal.GLBDateFormat)
+            End If
+        End If
+
+        'Too avoid flickering indata GUI
+        intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+
+        ParodSetFocus()
+
+        PerformanceLogger.Instance.FeatureEnded("TabStrip1_ClickEvent")
+
+        Exit Sub
+
+pErr:
+        ' Keeps intTabIndex on the current selection even after a failure.
+        intTabIndex = CShort(Me.TabStrip1.SelectedIndex)
+        Dim s As String = "TabStrip1_Click"
+        ShowMessage(Err, s)
+    End Sub
+
+    ''' <summary>
+    ''' -1 prints every tab. Otherwise only tabs whose Tag equals lngPerioID are printed, and tabs
+    ''' tagged "-1" are skipped. The selection stays on the last tab loaded.
+    ''' </summary>
+    Public Sub PrintParod(Optional ByRef lngPerioID As Integer = -1)
+        'If PerioID is chosen then that one is printed, default: all are printed
+        Dim i As Short
+
+        With TabStrip1
+
+            For i = 0 To .TabPages.Count - 1
+                If lngPerioID = -1 Then
+                    intTabIndex = i
+                    .SelectedIndex = i
+                    ' Setting SelectedIndex does not raise Click, so the handler is called
+                    ' directly to load the examination before PrintView.
+                    TabStrip1_ClickEvent(.TabPages(i), New System.EventArgs())
+                    PrintView()
+                ElseIf .TabPages(i).Tag <> "-1" And .TabPages(i).Tag = lngPerioID Then
+                    .SelectedIndex = i
+                    TabStrip1_ClickEvent(.TabPages(i), New System.EventArgs())
+                    PrintView()
+                End If
+            Next i
+        End With
+    End Sub
 End Class
