@@ -9,6 +9,7 @@ using OPUS.Main;
 using OPUS.Global;
 using OPUS.General;
 using OPUS.Data.Main;
+using OPUS.Data.Scheduler;
 using OPUS.DataAccess.Main;
 using OPUS.PayTerminals;
 using OPUS.UI.General;
@@ -16,7 +17,7 @@ using OPUS.UI.Main.Properties;
 
 namespace OPUS.UI.Main
 {
-	public class BusinessUI : MainActorUI
+	public partial class BusinessUI : MainActorUI
 	{
         //datasets
         DataSet _dsSMS;
@@ -306,8 +307,6 @@ namespace OPUS.UI.Main
             this.frmBusiness.cboCATType_IndexChanged += new System.EventHandler(this.cboCATType_SelectedIndexChanged);
             this.frmBusiness.PatDealsWithDentInc_Click += new System.EventHandler(this.chkPatDealsWithDentInc_Click);
             this.frmBusiness.PatDoNotDealWithHygInc_Click += new System.EventHandler(this.chkPatDoNotDealWithHygInc_Click);
-            this.frmBusiness.testRoundTrip_Click += new System.EventHandler(this.testRoundTrip_Click);
-			this.frmBusiness.testConnection_Click +=new EventHandler(testConnection_Click);
             this.frmBusiness.cboAvailablePT_IndexChanged += new System.EventHandler(this.cboAvailablePT_SelectedIndexChanged);
             this.frmBusiness.cboExportFileType_IndexChanged += new EventHandler(this.cboExpotFileType_IndexChanged);
             this.frmBusiness.cboInvoiceExportStatus_IndexChanged += new EventHandler(this.cboInvoiceExportStatus_IndexChanged);
@@ -2222,61 +2221,6 @@ namespace OPUS.UI.Main
         #endregion Certificate
 
         #region TandenTestRoundTrip
-        public void testRoundTrip_Click(object sender, System.EventArgs e)
-        {
-			frmSynchronousStatusInfo frmStatus = new frmSynchronousStatusInfo(1); //1 = Running
-
-            try
-            {
-                OpusGlobal opusGlobal = OpusGlobal.Instance();
-                DataSet ds = null;
-                frmStatus.Show();
-				Application.DoEvents();
-
-                Guid requestID = Guid.Empty;
-                TestRoundTripGetData(opusGlobal, ref ds, ref requestID);
-
-                Guid requestIDreceived = Guid.Empty;
-                DateTime receivedTime = new DateTime(1901, 1, 1);
-                for (int i = 0; i < ds.Tables["TestRoundTripResponse"].Rows.Count; i++)
-                {
-                    if ((Guid)ds.Tables["TestRoundTripResponse"].Rows[i]["RequestID"] == requestID)
-                    {
-                        requestIDreceived = (Guid)ds.Tables["TestRoundTripResponse"].Rows[i]["RequestID"];
-                        receivedTime = (DateTime)ds.Tables["TestRoundTripResponse"].Rows[i]["ReceivedTime"];
-                        this.frmBusiness.Cursor = Cursors.Default;
-						frmStatus.Close();
-                        UserMessage.ShowInformation("Answer from Försäkringskassan " + receivedTime.ToShortDateString() + " " + receivedTime.ToShortTimeString() + "\n" + "(requestID: " + requestIDreceived.ToString() + ")");
-                        return;
-                    }
-                }
-
-                System.Threading.Thread.Sleep(5000);
-
-                ds = TestRoundTripGetData2(opusGlobal, ds);
-
-                for (int i = 0; i < ds.Tables["TestRoundTripResponse"].Rows.Count; i++)
-                {
-                    if ((Guid)ds.Tables["TestRoundTripResponse"].Rows[i]["RequestID"] == requestID)
-                    {
-                        requestIDreceived = (Guid)ds.Tables["TestRoundTripResponse"].Rows[i]["RequestID"];
-                        receivedTime = (DateTime)ds.Tables["TestRoundTripResponse"].Rows[i]["ReceivedTime"];
-                        this.frmBusiness.Cursor = Cursors.Default;
-                        UserMessage.ShowInformation("Answer from Försäkringskassan " + receivedTime.ToShortDateString() + " " + receivedTime.ToShortTimeString() + "\n" + "(requestID: " + requestIDreceived.ToString() + ")");
-						frmStatus.Close();
-                        return;
-                    }
-                }
-                this.frmBusiness.Cursor = Cursors.Default;
-				frmStatus.Close();
-                UserMessage.ShowWarning("Answer from webservice not received!!");
-            }
-            catch (Exception ex)
-            {
-				frmStatus.Close();
-                HandleError(ex);
-            }
-        }
         private DataSet TestRoundTripGetData2(OpusGlobal opusGlobal, DataSet ds)
         {
             if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V1)
@@ -2316,118 +2260,9 @@ namespace OPUS.UI.Main
             }
             return ds;
         }
-        private void TestRoundTripGetData(OpusGlobal opusGlobal, ref DataSet ds, ref Guid requestID)
-        {
-            if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V1)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V2(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
-                System.Threading.Thread.Sleep(5000);
-                opusGlobal.DentalWebService.TandenGetMessage_V2(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
-                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V2(opusGlobal.ActiveBusiness.ActorID);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V2)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V3(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
-                System.Threading.Thread.Sleep(5000);
-                opusGlobal.DentalWebService.TandenGetMessage_V3(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
-                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V3(opusGlobal.ActiveBusiness.ActorID);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V3)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V4(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
-                System.Threading.Thread.Sleep(5000);
-                opusGlobal.DentalWebService.TandenGetMessage_V4(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
-                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V4(opusGlobal.ActiveBusiness.ActorID);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V4)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V5(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
-                System.Threading.Thread.Sleep(5000);
-                opusGlobal.DentalWebService.TandenGetMessage_V5(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
-                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V5(opusGlobal.ActiveBusiness.ActorID);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V5)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V6(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
-                System.Threading.Thread.Sleep(5000);
-                opusGlobal.DentalWebService.TandenGetMessage_V6(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
-                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V6(opusGlobal.ActiveBusiness.ActorID);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V6)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V7(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
-                System.Threading.Thread.Sleep(5000);
-                opusGlobal.DentalWebService.TandenGetMessage_V7(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
-                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V7(opusGlobal.ActiveBusiness.ActorID);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V7)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestRoundTrip_V8(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo, opusGlobal.ActiveEmployee.DisplayedPersonalNo);
-                System.Threading.Thread.Sleep(5000);
-                opusGlobal.DentalWebService.TandenGetMessage_V8(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo, opusGlobal.ActiveBusiness.ClinicNo);
-                ds = opusGlobal.DentalWebService.TandenGetTestRoundTripResponse_V8(opusGlobal.ActiveBusiness.ActorID);
-            }
-		}
         #endregion TandenTestRoundTrip
 
         #region TandenTestConnectivity
-		public void testConnection_Click(object sender, System.EventArgs e)
-		{
-			frmSynchronousStatusInfo frmStatus = new frmSynchronousStatusInfo(1); //1 = Running
-
-			try
-			{
-
-				OpusGlobal opusGlobal = OpusGlobal.Instance();
-				frmStatus.Show();
-				Application.DoEvents();
-
-				Guid requestID = Guid.Empty;
-				TandenTestConnectivity(opusGlobal, ref requestID);
-
-				frmStatus.Close();
-				this.frmBusiness.Cursor = Cursors.Default;
-				UserMessage.ShowInformation("Connection to Försäkringskassan OK!");
-				frmStatus.Close();
-			}
-			catch (Exception ex)
-			{
-                frmStatus.Close();
-				HandleError(ex);
-			}
-		}
-
-		private void TandenTestConnectivity(OpusGlobal opusGlobal, ref Guid requestID)
-		{
-            if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V1)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V2(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V2)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V3(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V3)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V4(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V4)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V5(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V5)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V6(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V6)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V7(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
-            }
-            else if (opusGlobal.App.FKServiceVersion == OPUS.BusinessLogic.Enums.FKServiceVersion.V7)
-            {
-                requestID = opusGlobal.DentalWebService.TandenTestConnectivity_V8(opusGlobal.ActiveBusiness.ActorID, opusGlobal.ActiveBusiness.OrgNo);
-            }
-		}
         #endregion
 
         #region Export

@@ -3,8 +3,9 @@ using System.ComponentModel;
 using System.Data;
 using System.Windows.Forms;
 using OPUS.BusinessLogic.Enums;
-using OPUS.BusinessLogic.Facade.Economy;
+using OPUS.BusinessLogic;
 using OPUS.Data.Main;
+using OPUS.Data.Scheduler;
 using OPUS.General;
 using OPUS.Global;
 using OPUS.Main;
@@ -427,14 +428,14 @@ namespace OPUS.UI.Main
             // handlers.
             loadingData = true;
             frmEnterprise.txtExportFilePath.DataBindings.Add("Text", _dsActor, tableName + ".ExportFilePath", true);
-            frmEnterprise.cboExportFileType.DataSource = InvoiceExport.GetAllExportFormats();
+            frmEnterprise.cboExportFileType.DataSource = Facade.Economy.InvoiceExport.GetAllExportFormats();
             frmEnterprise.cboExportFileType.ValueMember = "ID";
             frmEnterprise.cboExportFileType.DisplayMember = "DisplayName";
 
             // Before a format is selected SelectedValue may be null, so GALBEMEX decides the first
             // status list; PopulateInvoiceExportStatus replaces it once the saved type is set.
             ExportFormatEnum selectedformat = (ExportFormatEnum)(frmEnterprise.cboExportFileType.SelectedValue ?? ExportFormatEnum.GALBEMEX);
-            frmEnterprise.cboExportStatus.DataSource = InvoiceExport.GetAllStatusFormats(selectedformat);
+            frmEnterprise.cboExportStatus.DataSource = Facade.Economy.InvoiceExport.GetAllStatusFormats(selectedformat);
             frmEnterprise.cboExportStatus.ValueMember = "ID";
             frmEnterprise.cboExportStatus.DisplayMember = "DisplayName";
             frmEnterprise.dtpExportInvoiceDate.DataBindings.Add("Value", _dsActor, tableName + ".ExportInvoiceDate", true, DataSourceUpdateMode.OnValidation, 0);
@@ -815,7 +816,7 @@ namespace OPUS.UI.Main
         {
             // Without a file type the current status list is left unchanged.
             if (this.frmEnterprise.cboExportFileType.SelectedValue != null)
-                this.frmEnterprise.cboExportStatus.DataSource = InvoiceExport.GetAllStatusFormats((ExportFormatEnum)this.frmEnterprise.cboExportFileType.SelectedValue);
+                this.frmEnterprise.cboExportStatus.DataSource = Facade.Economy.InvoiceExport.GetAllStatusFormats((ExportFormatEnum)this.frmEnterprise.cboExportFileType.SelectedValue);
         }
     }
 }

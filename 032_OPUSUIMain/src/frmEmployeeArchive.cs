@@ -18,7 +18,7 @@ namespace OPUS.UI.Main
     /// <summary>
     /// Select an employee from a given business
     /// </summary>
-    public partial class frmEmployeeArchive : frmBase
+    public class frmEmployeeArchive : frmBase
     {
         #region private properties
         private bool _loadingData;
@@ -1412,6 +1412,38 @@ namespace OPUS.UI.Main
         #endregion Overrides
 
 
+        /// <summary>
+        /// Opens the business archive and reloads businesses and employees
+        /// </summary>
+        /// <param name="sender">The object that creates the event, in this case the Business button</param>
+        /// <param name="e">Event arguments</param>
+        private void cmdBusiness_Click(object sender, EventArgs e)
+        {
+            frmBusinessArchive f = new frmBusinessArchive();
+            f.ShowDialog();
+
+            // Refresh businesses from database
+            OpusGlobal.Instance().RefreshBusinesses(this);
+
+            // The business list is rebound below; without the flag its SelectedIndexChanged would
+            // rebuild the grid an extra time.
+            this._loadingData = true;
+
+            // Fill businesses
+            FillBusinessSelector();
+
+            // Fill Grid
+            FillEmployeeGrid();
+
+            // Set no of active employees
+            SetNoOfActiveLabel();
+
+            // Set controls
+            SetControls();
+
+            this.txtLastName.Select();
+            this._loadingData = false;
+        }
 
         private void btnAddEmployee_Click(object sender, EventArgs e)
         {
@@ -1961,6 +1993,7 @@ namespace OPUS.UI.Main
             this.cmdBusiness.TabIndex = 21;
             this.cmdBusiness.Text = "...";
             this.cmdBusiness.UseVisualStyleBackColor = false;
+            this.cmdBusiness.Click += new System.EventHandler(this.cmdBusiness_Click);
             // 
             // btnAddEmployee
             // 

@@ -306,6 +306,19 @@ namespace OPUS.UI.Main
         }
         #endregion
 
+        /// <summary>
+        /// Settings may change, so the messages for the booking are reloaded from the service after
+        /// the dialog closes. Any edits in this form that were not saved are thrown away.
+        /// </summary>
+        private void cmdSetup_Click(object sender, EventArgs e)
+		{
+			var objSMSSetting = new frmSMSSetting();
+			objSMSSetting.ShowDialog(this);
+			DataSet dsSMS = _sms.GetSMSByBookingID(_bookingID);
+            _dataSMS = _sms.ConvertSMSDataSetToArrayList(dsSMS, _bookingID, SMS_Type.ReminderSMS);
+            IniSMS();
+		}
+
 		private void cmdGetDefault_Click(object sender, EventArgs e)
 		{
 			// Default text goes only into panels that are enabled and only for messages that have

@@ -750,6 +750,7 @@ namespace OPUS.UI.Main
             this.cmdSetup.Location = new System.Drawing.Point(12, 545);
             this.cmdSetup.Size = new System.Drawing.Size(90, 27);
             this.cmdSetup.Text = "cmdSetup";
+            this.cmdSetup.Click += new System.EventHandler(this.cmdSetup_Click);
             this.cmdGetDefault.Name = "cmdGetDefault";
             this.cmdGetDefault.Location = new System.Drawing.Point(112, 545);
             this.cmdGetDefault.Size = new System.Drawing.Size(90, 27);

@@ -323,6 +323,20 @@ namespace OPUS.UI.General
             return "";
         }
 
+        /// <summary>
+        /// As InputBox, with the box limited to the kind of text boxType names (032's BusinessUI asks a numeric code).
+        /// </summary>
+        public static String InputBox(IWin32Window owner, String caption, String message, String defaultValue, HorizontalAlignment ha, BoxType boxType)
+        {
+            frmInputBox inputBox = new frmInputBox(caption, message, defaultValue, ha);
+            inputBox.SetNumericOnly(boxType == BoxType.NumericOnly);
+
+            if (inputBox.ShowDialog(owner) == DialogResult.OK)
+                return inputBox.Tag.ToString();
+
+            return "";
+        }
+
         private static void Translate() {
             try {
                 _resOpusCaption = string.Format("{0} {1}", Application.ProductName, Application.ProductVersion);

@@ -32,6 +32,21 @@ namespace OPUS.UI.General
 			this.txtValue.UseSystemPasswordChar = isPassword;
 		}
 
+		/// <summary>
+		/// Lets only digits (and control keys) into the box.
+		/// </summary>
+		public void SetNumericOnly(bool numericOnly)
+		{
+			this.txtValue.KeyPress -= txtValue_KeyPressNumeric;
+			if (numericOnly)
+				this.txtValue.KeyPress += txtValue_KeyPressNumeric;
+		}
+
+		private void txtValue_KeyPressNumeric(object sender, KeyPressEventArgs e)
+		{
+			e.Handled = !char.IsDigit(e.KeyChar) && !char.IsControl(e.KeyChar);
+		}
+
 		private void cmdOK_Click(object sender, EventArgs e)
 		{
 			this.Tag = this.txtValue.Text;

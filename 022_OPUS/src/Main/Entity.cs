@@ -296,6 +296,8 @@ namespace OPUS.Main
         BookingReportStatusOK = 285,
         Bruker = 286,
         Business = 287,
+        // 032's BusinessUI asks the export group's right of the business card under this name: the business entity.
+        BusinessBase = Business,
         BusinessEmployee = 288,
         BusinessImageHandling = 289,
         BusinessLog = 290,

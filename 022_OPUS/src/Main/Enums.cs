@@ -400,7 +400,10 @@ namespace OPUS.Main
         Digitalrøntgen = Opus,
         // 007's BetAvt (s8-economy) prints the payment plan's part invoices with the credit-information prints
         // (PrintSDelFakturaKI) in this minor type, the rule the payment list keeps for Kredittinformasjon: the same type.
-        OpusKrone = Kredittinformasjon
+        OpusKrone = Kredittinformasjon,
+        // 032's BusinessUI hides the company-texts box in the Swedish document-management type (SFM); no bit is left:
+        // new, the first free value that no member holds (the type is compared whole).
+        SFMDocMang = 3
     }
 
     [Serializable]
@@ -582,6 +585,11 @@ namespace OPUS.Main
         SpecialAccess = Yes,
         // 018's health declaration ties its toolbox button to Use: the single right of an execute-type entity, Yes (as Execute).
         Use = Yes,
+        // 032's BusinessUI asks Allow of the general, patient, bank OCR and business entities (showing a group or
+        // button): the single right of an execute-type entity, Yes (as Use); EnterpriseUI asks AdvancedSettings of the
+        // organisation's extra settings: changing settings, Modify (as KassakompisSettings).
+        Allow = Yes,
+        AdvancedSettings = Modify,
         // 007's BetAvt designer asks Insert: the right to create.
         Insert = Create,
         // Written from 056's frmOPUS.SetPermissions/Translate: New is the right to create.

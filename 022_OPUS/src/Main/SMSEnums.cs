@@ -121,6 +121,9 @@ namespace OPUS.Main
         Ready = Active,
         // 055's SchedulerUI rebuilds a resized booking's reminders while the SMS service is online: the active state.
         SMSonline = Active,
+        // 032's BusinessUI stores the business card's SMS box in SMSSettings.UseSMS under these names: on, off.
+        UseSMS = Active,
+        NoSMS = Inactive,
         // 055's SchedulerUI.SalesOfferSms: the SMS test's failing answer ("SMS service not defined or in error state"),
         // which 032's TestSMS gives as Blocked.
         Error = Blocked,

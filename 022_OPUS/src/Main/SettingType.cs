@@ -79,6 +79,9 @@ namespace OPUS.Main
         // 007's frmJrLinje (s8) reads settings 215 (the material order) and 216 (the material columns) under these names;
         // 070's OpusDBPredef seeds both with setting type 13, the business.
         System = Business,
-        GeneralTreatmentSettingsOfTypeString = Business
+        GeneralTreatmentSettingsOfTypeString = Business,
+        // 032's EnterpriseUI reads and saves the enterprise card's list defaults (groups 8001-8005, which 070 seeds as
+        // economic-group settings, type 10) for the enterprise under this name: the enterprise's scope.
+        Setting = Enterprise
     }
 }

@@ -19,6 +19,11 @@ namespace OPUS.BusinessLogic.Enums
         SveaExport = SveaFinans,
         CredicareExport = CREDICARE,
         PayzmartExport = Payzmart,
-        PayexExport = PayEx
+        PayexExport = PayEx,
+        // 032's BusinessUI: no format chosen; the column's unset value (ISNULL(ExportFileType, 0) in CredicareController,
+        // BusinessBase's default 0).
+        Blank = 0,
+        // 032's EnterpriseUI: the program's own default format, under its maker's name.
+        GALBEMEX = OPUS_DEFAULT
     }
 }

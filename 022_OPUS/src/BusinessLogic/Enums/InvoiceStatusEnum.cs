@@ -20,6 +20,18 @@ namespace OPUS.BusinessLogic.Enums
         // status and the mixed status of a batch stand nowhere: values new.
         ExportInvoice = Exported,
         FinalExportInvoice = 12,
-        Invoice = 13
+        Invoice = 13,
+        // 032's BusinessUI/EnterpriseUI (the export status combo): no status chosen is NONE under other names; the status
+        // that shows the export date picker (the export waits for ExportInvoiceDate) is EXPORT_AT_SPECIFIC_DATE.
+        None = NONE,
+        Blank = NONE,
+        ManuelCreditInvoice = EXPORT_AT_SPECIFIC_DATE,
+        LøbendeOgKommende = EXPORT_AT_SPECIFIC_DATE,
+        // 032's EnterpriseUI stores these from its four status buttons (all, closed, open, after); no SQL or sibling
+        // gives them: new values, the next free ones.
+        AlleControl = 14,
+        LukkedeControl = 15,
+        AapneControl = 16,
+        After = 17
     }
 }

@@ -9,6 +9,8 @@ namespace OPUS.Data.Main
         Active_For_Business = Business,
         // 032's frmPrices offers a new price in every price list: neither owner selection; new (PriceFetcher then
         // filters on no business or enterprise).
-        All = 3
+        All = 3,
+        // 032's BusinessUI asks for the lists of the business card's actor: the Business selection.
+        ActorList = Business
     }
 }

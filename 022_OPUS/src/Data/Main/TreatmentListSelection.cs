@@ -19,6 +19,8 @@ namespace OPUS.Data.Main
         AssignedToActor = 7,
         // 032's frmAddToTreatmentLists ("my" lists) passes the active employee and its business, as the Employee
         // selection reads them: the same selection under another name.
-        My = Employee
+        My = Employee,
+        // 032's BusinessUI: the lists of the business and of its enterprise, as the Business selection gives them.
+        ActorAndEnterprise = Business
     }
 }

@@ -12,6 +12,8 @@ namespace OPUS.Data.Scheduler
         Active_for_employee = Employee,
         Active_for_business = Business,
         Active = 4,
-        Active_for_office = 5
+        Active_for_office = 5,
+        // 032's BusinessUI asks for the lists of the business card's actor: the Business selection.
+        ActorList = Business
     }
 }

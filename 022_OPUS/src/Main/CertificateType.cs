@@ -1,0 +1,15 @@
+// Written from its callers (032's BusinessUI and ExternalService/ctrlWebServiceTab): the kinds of certificate stored in
+// column Certificate.CertificateType. The first commit's SQL gives two: 1, the business's client certificate
+// (CertificateFetcher), and 9, the HelseID key file with its authorization URL (GetHealthID); the others stand nowhere:
+// new values, the next free ones.
+namespace OPUS.Main
+{
+    public enum CertificateType : short
+    {
+        ClientAuthentication = 1,
+        SNKOK_AuthorizationURL = 9,
+        PKCS12_standard = 10,
+        PKCS12_CertificateLogin = 11,
+        Maskinporten_AuthorizationURL = 12
+    }
+}
