@@ -1,7 +1,7 @@
 ' Balanse stood nowhere: written from its callers. InngGiro2.mEndreForfall_Click and frmUtskriftFakturor hand it the window
 ' to answer (frmInngGiro2), LoadType 5 and the due date (dtmDate), show it as a dialog and then read the window's dtmForFall
 ' and bCancel: OK hands back the date chosen, cancel or closing sets bCancel. Service.OpenInitialBalance's other load
-' types (the initial balances) and its Lagre are not written: no caller tells what they show or save.
+' types, the initial balances, are saved by Lagre (Balanse.InitialBalance.vb).
 Friend Class Balanse
     Inherits OPUS.UI.General.frmBase
 
@@ -40,9 +40,15 @@ Friend Class Balanse
         ' Until OK is pressed the answer is "cancelled".
         If frmInngGiro2 IsNot Nothing Then frmInngGiro2.bCancel = True
         If dtmDate > dtpDate.MinDate Then dtpDate.Value = dtmDate
+        VisFelt()
     End Sub
 
     Private Sub OKPB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKPB.Click
+        ' An initial balance is saved (its amount given where it has one); the due date is handed back.
+        If LoadType <> 5 Then
+            If Not BelopOK() Then Exit Sub
+            Lagre()
+        End If
         dtmDate = dtpDate.Value.Date
         If frmInngGiro2 IsNot Nothing Then
             frmInngGiro2.dtmForFall = dtmDate

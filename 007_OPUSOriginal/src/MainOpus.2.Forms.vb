@@ -2,6 +2,7 @@
 ' Re-checked s6-e4 (s7-I: StartBetaling builds again with frmFaktKont and stands in MainOpus.2.vb; the receipt prints PrintKvitteringIs/PrintMiniKvittering/PrintMiniKvitteringIs build now): StartDagsoppgjør waits for frmOmsetn, LagKvittering for PrintSKvitto.
 ' Re-checked s7-T: StartDagsoppgjør (frmOmsetn builds; MainOpus.2.vb) came back. 1 wait; first errors: LagKvittering: BC30451 'PrintSKvitto' is not declared.
 ' Re-checked s8-economy: LagKvittering waits for PrintKvittering and PrintSKvitto (stand nowhere) and modCAT's PrintCAT/PrintMiniCAT (modCAT.Forms.vb: Journal.SlettLinje).
+' s8-economy2: PrintKvittering and PrintSKvitto written (modFaktura.Kvittering.vb); LagKvittering still waits for modCAT's PrintCAT/PrintMiniCAT: BC30456 'SlettLinje' is not a member of 'Journal' (Journal.Gaps.vb, issue 37).
 Imports OPUS.UI.General
 Imports OPUS.Global
 

@@ -1,63 +1,11 @@
 ' Left out: members moved unchanged out of Service.vb; each waits for the first error named here (re-checked s7-T against today's build, with the forms of s4-s7 in: Notatblokk, Utestående, frmOmsetn/frmOmsetn2, frmPaymentView, frmHenvList, frmRptTHD, frmTannlanradex, frmCfgAccLink, frmDigitalNorrador, frmUtskriftFakturor, frmAbonn, FKassen ... build, and the members that open them stand in Service.vb/Service.Screens.vb).
 ' Still waiting: GetSETVRForm for FKassen.cmdDebiter_Click (stands nowhere); GetChildDentalCareForm for frmAbonn.HentDataBarn (stands nowhere); both OpenInitialBalance for Balanse.Lagre (Balanse stands nowhere); the IA prints for Norsk's left-out SkrivNoSamleregning/08/09 (PrintIA050618, PrintIA050622, PrintIA050622_09/_10), SkrivNoTrygdRegnAnnen (PrintIA050614) and SkrivNoTrygdSkjema/08 (PrintIA050612, PrintIA050620); RollBackTVR2008 for RollBackTVR (left out). s7-T: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient build and stand in Service.vb (their 022 members in IClassicService.Screens.cs).
+' s8-economy2: both OpenInitialBalance came back (Balanse.Lagre written; Service.vb).
 ' Re-checked s8-economy: GetSETVRForm (FKassen's debit) and GetChildDentalCareForm (frmAbonn.HentDataBarn written) came back (Service.vb; their 022 members in IClassicService.Screens.cs). Still waiting: both OpenInitialBalance for Balanse.Lagre (what an initial balance saves no caller tells); the IA prints for Norsk's left-out SkrivNo*; RollBackTVR2008 for RollBackTVR.
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Class Service
 
-
-    ''' <summary>
-    ''' Same as the overload above, but the form is shown modeless and receives the due date first.
-    ''' The due date is not used on the direct-save path.
-    ''' </summary>
-    Sub OpenInitialBalance(ByVal frmParent As System.Windows.Forms.Form, ByVal loadType As Short, ByVal invoiceDueDate As Date) Implements BusinessLogic.Interfaces.IClassicService.OpenInitialBalance
-        On Error GoTo ErrorHandler
-
-        'Kontrollerar om ingående saldo kan öppnas
-        If Not OKToOpenBalance(loadType) Then Exit Sub
-        With Balanse.DefInstance
-
-            .LoadType = loadType
-            If loadType = 3 And OpusLang = 0 Then
-                .Lagre()
-            Else
-                .dtmDate = invoiceDueDate
-                .Show()
-            End If
-        End With
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-
-    End Sub
-
-    ''' <summary>
-    ''' Runs only after OKToOpenBalance allows it. With loadType 3 and OpusLang 0, Lagre saves at
-    ''' once and nothing is shown. Otherwise the shared Balanse form opens modally over frmParent.
-    ''' </summary>
-    Sub OpenInitialBalance(ByVal frmParent As System.Windows.Forms.Form, ByVal loadType As Short) Implements BusinessLogic.Interfaces.IClassicService.OpenInitialBalance
-        On Error GoTo ErrorHandler
-
-        'Kontrollerar om ingående saldo kan öppnas
-        If Not OKToOpenBalance(loadType) Then Exit Sub
-        With Balanse.DefInstance
-
-            .LoadType = loadType
-            If loadType = 3 And OpusLang = 0 Then
-                .Lagre()
-            Else
-                .ShowDialog(frmParent)
-            End If
-        End With
-        Exit Sub
-
-ErrorHandler:
-        Err.Description &= vbCrLf & "OPUS"
-        Call Err.Raise(Err.Number, Err.Source, Err.Description)
-
-    End Sub
 
     ' s7-c: GetPaymentSurveyForm and GetTurnOverSurveyForm2 stand in Service.Screens.vb again (frmPaymentView and frmOmsetn2 build).
     ' s7-c: frmOmsetn and Utestående build now, but not their constructors (frmOmsetn.Waiting.vb: Entity.BILLING, Permission.SEARCH_MASTER_LICENSE, SettingType.SYSTEM and its SetPermissions' rights stand nowhere; Utest_ende.Waiting.vb: SetPermissions' Entity.Order, Permission.ItemApprove/ItemApprove_Link), and frmOmsetn's data load HentData stands nowhere: GetTurnOverSurveyForm, GetOutstandingSurvey and GetClaimFK_FK65Plus_Patient wait for those. (s7-T: they build now and stand in Service.vb.)

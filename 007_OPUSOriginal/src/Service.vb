@@ -936,6 +936,59 @@ ErrorHandler:
         End Try
     End Function
     ''' <summary>
+    ''' Same as the overload above, but the form is shown modeless and receives the due date first.
+    ''' The due date is not used on the direct-save path.
+    ''' </summary>
+    Sub OpenInitialBalance(ByVal frmParent As System.Windows.Forms.Form, ByVal loadType As Short, ByVal invoiceDueDate As Date) Implements BusinessLogic.Interfaces.IClassicService.OpenInitialBalance
+        On Error GoTo ErrorHandler
+
+        'Kontrollerar om ingående saldo kan öppnas
+        If Not OKToOpenBalance(loadType) Then Exit Sub
+        With Balanse.DefInstance
+
+            .LoadType = loadType
+            If loadType = 3 And OpusLang = 0 Then
+                .Lagre()
+            Else
+                .dtmDate = invoiceDueDate
+                .Show()
+            End If
+        End With
+        Exit Sub
+
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+
+    End Sub
+
+    ''' <summary>
+    ''' Runs only after OKToOpenBalance allows it. With loadType 3 and OpusLang 0, Lagre saves at
+    ''' once and nothing is shown. Otherwise the shared Balanse form opens modally over frmParent.
+    ''' </summary>
+    Sub OpenInitialBalance(ByVal frmParent As System.Windows.Forms.Form, ByVal loadType As Short) Implements BusinessLogic.Interfaces.IClassicService.OpenInitialBalance
+        On Error GoTo ErrorHandler
+
+        'Kontrollerar om ingående saldo kan öppnas
+        If Not OKToOpenBalance(loadType) Then Exit Sub
+        With Balanse.DefInstance
+
+            .LoadType = loadType
+            If loadType = 3 And OpusLang = 0 Then
+                .Lagre()
+            Else
+                .ShowDialog(frmParent)
+            End If
+        End With
+        Exit Sub
+
+ErrorHandler:
+        Err.Description &= vbCrLf & "OPUS"
+        Call Err.Raise(Err.Number, Err.Source, Err.Description)
+
+    End Sub
+
+    ''' <summary>
     ''' Only loadType 3, 4 and 6 have checks, and every other type is allowed. For loadType 3, an
     ''' OpusLang other than 0 or 1 leaves the result False.
     ''' </summary>

@@ -442,14 +442,18 @@ namespace OPUS.Main
     /// <summary>
     /// Written from its readers: the initial-balance menus of 056's main window hand 018's UIDental.OpenInitialBalance one
     /// of these, which 007's Service.OpenInitialBalance passes on as the classic Balanse form's load type (a Short). The
-    /// Balanse form's own load types 3 (saved at once in Swedish) and 5 (the due date) are named by its callers; no file
-    /// gives these, so they take the next free values after 5.
+    /// load types 3 (the initial balance, saved at once in Norway), 4 and 6 (the incoming qualifying amount under and over
+    /// 65: Service.OKToOpenBalance checks them) and 5 (the due date) are named by Balanse's callers; no file gives the
+    /// other three, so they take the next free values after 6.
     /// </summary>
     public enum BalanceLoadType : short
     {
-        TVR2008 = 6,
-        InheritedBalance2 = 7,
-        ForTVR2008 = 8
+        InitialBalance = 3,
+        InitialQualifyingAmount = 4,
+        InitialQualifyingAmount65 = 6,
+        TVR2008 = 7,
+        InheritedBalance2 = 8,
+        ForTVR2008 = 9
     }
 
     public enum OpusWindowType

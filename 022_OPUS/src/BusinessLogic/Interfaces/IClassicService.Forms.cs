@@ -8,8 +8,6 @@ namespace OPUS.BusinessLogic.Interfaces
     public partial interface IClassicService
     {
         bool RollBackTVR2008(long recordID, long seClaimMessageID, int RID, int insuranceSystem, bool sendReverseClaim);
-        void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
-        void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         void ExportDG();
         System.Windows.Forms.Form GetGalbemexLinkSettings();
     }

@@ -82,6 +82,9 @@ namespace OPUS.BusinessLogic.Interfaces
         bool OKToOpenBalance(short loadType);
         System.Windows.Forms.Form GetChildDentalCareForm();
         System.Windows.Forms.Form GetSETVRForm(bool abonnemang);
+        // s8-economy2: the initial balances (Balanse.Lagre written).
+        void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType);
+        void OpenInitialBalance(System.Windows.Forms.Form frmParent, short loadType, System.DateTime invoiceDueDate);
         // s8: the log of HELFO's application receipts (023's frm_ApplikasjonsLogg) builds now.
         System.Windows.Forms.Form GetGalbemexLinkAppRec();
         // s8-norsk: 007's Norwegian claim forms and collective claims of 2007-2010 (Service.PrintIA0506xx over Norsk's prints).

@@ -1,0 +1,67 @@
+Imports System.Data
+Imports System.Globalization
+Imports System.Reflection
+Imports System.Threading
+Imports OPUS.Original
+Imports Xunit
+
+' The initial balance saved (Balanse.Lagre's journal line) and the Swedish receipt of a payment (s8-economy2).
+Public Class InitialBalanceReceiptTests
+
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    <Fact>
+    Public Sub InitialQualifyingAmountIsSavedAsTheJournalLineTheCompensationSumsRead()
+        ' The 65+ choice as Service.OpenInitialBalance opens it: its caption, then the line OK saves.
+        Using f As New Balanse With {.LoadType = 6}
+            f.GetType().GetMethod("Balanse_Load", Flags).Invoke(f, {f, EventArgs.Empty})
+            Assert.Equal("Ingående högkostnadsskydd 65+", f.Text)
+        End Using
+        Dim dato As New Date(2026, 3, 2)
+        Dim cmd As ADODB.Command = Balanse.LagreKommando(6, dato, 1250.5, "Folktandvården", 2, 1, 3, 9)
+        Assert.StartsWith("INSERT INTO Journal (BID, RID, PID, User_ID, Dato, RefDato, Kode, Tekst, Status, Fakturert, Skjult, RefHon, Fordeling)", cmd.CommandText)
+        Dim values = Enumerable.Range(0, cmd.Parameters.Count).Select(Function(i) cmd.Parameters(i).Value).ToArray()
+        Assert.Equal(New Object() {2, 1, 3, 9, dato, dato, 1401}, values.Take(7).ToArray())
+        Assert.Equal(New Object() {1250.5, "Ä"}, values.Skip(8).ToArray())
+        ' FKassen reads the caregiver between "från" and the comma.
+        Dim tekst As String = CStr(values(7))
+        Dim x As Integer = InStr(tekst, "från"), y As Integer = InStr(tekst, ",")
+        Assert.Equal("Folktandvården", Mid(tekst, x + 5, y - (x + 5)))
+        ' Under 65 the line is a 1400 of Fordeling N; the period start (load type 3) a 1300 with no amount.
+        Assert.Equal(New Object() {1400, "N"}, {Balanse.LagreKommando(4, dato, 10, "", 2, 1, 3, 9).Parameters(6).Value, Balanse.LagreKommando(4, dato, 10, "", 2, 1, 3, 9).Parameters(9).Value})
+        Dim start As ADODB.Command = Balanse.LagreKommando(3, dato, 0, "", 2, 1, 3, 9)
+        Assert.Equal(New Object() {1300, DBNull.Value}, {start.Parameters(6).Value, start.Parameters(8).Value})
+    End Sub
+
+    <Fact>
+    Public Sub SwedishReceiptShowsTheTreatmentsTheInsurersShareAndThePatientsPayment()
+        ' PrintSKvitto's report, unspecified: the payment's lines (two treatments, the 2008 claim, the rounding) and
+        ' the payment of 700.
+        Dim t As New DataTable()
+        For Each c In {"Kode", "InsuranceSystem", "Hon", "RefHon", "RefTB", "FKHon1", "FkHon2"}
+            t.Columns.Add(c, GetType(Double))
+        Next
+        t.Rows.Add(24010, 200807, 800.4, DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value)
+        t.Rows.Add(24020, 200807, 400, DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value)
+        t.Rows.Add(32001, 200807, DBNull.Value, 300, 200, DBNull.Value, DBNull.Value)
+        t.Rows.Add(2600, DBNull.Value, -0.4, DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value)
+        Dim rs As New ADODB.Recordset
+        rs.GetType().GetMethod("OpenFromTable", Flags).Invoke(rs, {t, Nothing, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockBatchOptimistic, ""})
+        Dim rpt As New rptSKvitto With {.Spes = False}
+        rpt.GetType().GetField("rs", Flags).SetValue(rpt, rs)
+        rpt.GetType().GetField("Kvittoarvode", Flags).SetValue(rpt, -700.0)
+        Dim saved = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+        Try
+            rpt.GetType().GetMethod("Detail_Format", Flags).Invoke(rpt, {rpt, EventArgs.Empty})
+        Finally
+            Thread.CurrentThread.CurrentCulture = saved
+        End Try
+        Assert.Equal("1,200.40", rpt.DTotal.Text)
+        Assert.Equal("-0.40", rpt.Label20.Text)
+        Assert.Equal("300.00", rpt.lblATB.Text)
+        ' What the insurer still owes once the patient's 700 is paid: 1200.40 - 700 - 300 - 200 - 0.40.
+        Assert.Equal("0.00", rpt.lblFKArvode.Text)
+        Assert.Equal("700.00", rpt.lblPatAvg.Text)
+    End Sub
+End Class
