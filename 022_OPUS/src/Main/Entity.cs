@@ -826,6 +826,9 @@ namespace OPUS.Main
         PasientUndersokelse = 1513,
         // 007's frmDigitalNorrador (s8-economy) ties its copy buttons to the cash-register companion's settings (Kassakompis);
         // no seed or upgrade step registers it: new (a number well clear of the last one).
-        Kassakompis = 1491
+        Kassakompis = 1491,
+        // 007's outstanding survey (Utestående.SetPermissions, s8-economy2) opens its selection with the approval rights of
+        // Order; no seed or upgrade step registers it: new (a number well clear of the last one).
+        Order = 1521
     }
 }

@@ -555,6 +555,10 @@ namespace OPUS.Main
         // 055's SchedulerUI.Form_KeyUp (Shift+F3) shows the bookings' amounts with this right; no right of that name stands
         // anywhere and no bit is free: the money colouring, which this version's form hides, asks for full control.
         Money = FullControl,
+        // 007's outstanding survey (Utestående.SetPermissions) asks an order's item approval and its linked approval; no bit
+        // is free: approving is the single right of an execute-type entity (Yes, as Execute), the linked one the right over all.
+        ItemApprove = Yes,
+        ItemApprove_Link = All,
         // The rights 007's payment screen (InngGiro2) asks for under other names: the Norwegian Lese/Endre/Administrere
         // are Read/Modify/Admin; ReadAccess, Owner, GrantedAll, RootAccess and ListAndPreview are Read, Own, All,
         // FullControl and View; SpecialAccess is the single right of an execute-type entity, Yes (as Execute).
