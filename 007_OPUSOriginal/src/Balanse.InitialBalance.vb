@@ -5,7 +5,7 @@
 ' high-cost fee of a 1100 line by their RefHon (Svensk.TVRHelpSumJTOT), FKassen reads the caregiver after "från" in their
 ' text up to the comma, and the 2008 reform's period start (1300) and incoming high cost (1402) are written through the
 ' dental service as frmJrLinje's new compensation period is (RecordModifier.CreateSeTVR2008*Record). Load type 3 asks for
-' the treatment to be finished in Sweden (Service.OKToOpenBalance) and is saved at once, dated today, in Norway.
+' the treatment to be finished with OpusLang 1 (Service.OKToOpenBalance) and is saved at once, dated today, with OpusLang 0.
 Imports OPUS.Global
 Imports BLT = OPUS.Main.BalanceLoadType
 

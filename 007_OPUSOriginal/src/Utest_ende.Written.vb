@@ -1,13 +1,13 @@
 Option Strict Off
 Option Explicit On
 ' Written from its callers in Utest_ende.frm.vb (the outstanding-invoice survey Utestående), which compare
-' UpgradeSupport.OpusLang with it: the language indexes OpusLang gives (Norway 0, Sweden 1, Finland 3, as the survey's own
-' SQL reads them: OpusLang 1 asks for the Swedish 2008 insurance system). OpusLang gives Iceland and Estonia no index of
-' their own in this version: Iceland takes the same new value as RallavikLangType.IS (6), EstoniaEST is new.
+' UpgradeSupport.OpusLang with it: the language indexes OpusLang gives (Norway 1, Sweden 2, Finland 3). OpusLang gives
+' Iceland and Estonia no index of their own in this version: Iceland takes the same new value as RallavikLangType.IS (6),
+' EstoniaEST is new.
 Partial Class Utestående
     Private Enum CountryCode As Short
-        Norway = 0
-        Sweden = 1
+        Norway = 1
+        Sweden = 2
         Finland = 3
         Iceland = 6 ' new
         EstoniaEST = 10 ' new

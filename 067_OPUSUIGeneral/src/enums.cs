@@ -304,7 +304,9 @@ namespace OPUS.UI.General
 		// 007's BetAvt prints the payment plan's grid (rptTrueDBGrid) with it: a plain report, the Standard profile.
 		opBetalingsplan = Standard,
 		// 007's outstanding invoices (Utestående) print their grid with it: a plain report, the Standard profile.
-		Printout = Standard
+		Printout = Standard,
+		// 007's payment survey (frmPaymentView) prints its grid (rptTurnover) with it: a plain report, the Standard profile.
+		OpenDocument = Standard
 	}
 
 	/// <summary>

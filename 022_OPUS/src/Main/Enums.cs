@@ -442,7 +442,7 @@ namespace OPUS.Main
     /// <summary>
     /// Written from its readers: the initial-balance menus of 056's main window hand 018's UIDental.OpenInitialBalance one
     /// of these, which 007's Service.OpenInitialBalance passes on as the classic Balanse form's load type (a Short). The
-    /// load types 3 (the initial balance, saved at once in Norway), 4 and 6 (the incoming qualifying amount under and over
+    /// load types 3 (the initial balance, saved at once with the first language index), 4 and 6 (the incoming qualifying amount under and over
     /// 65: Service.OKToOpenBalance checks them) and 5 (the due date) are named by Balanse's callers; no file gives the
     /// other three, so they take the next free values after 6.
     /// </summary>

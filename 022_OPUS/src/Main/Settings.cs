@@ -86,7 +86,10 @@ namespace OPUS.Main
         apps__Columns = FormAppointmentsShownColumns,
         // 007's frmHenvList keeps the six shown columns of its referral (remiss) list under this name: RemittanceShownColumns
         // (070 seeds it "111111", the columns to show in the remittance list).
-        StatusViewSettings = RemittanceShownColumns
+        StatusViewSettings = RemittanceShownColumns,
+        // 007's payment survey (frmPaymentView) keeps what is checked under this name: frmPaymentViewSettings (070 seeds it as
+        // group 9000, code 45, "What is checked in frmPaymentView").
+        Value53 = frmPaymentViewSettings
     }
 
     [Serializable]
@@ -434,7 +437,9 @@ namespace OPUS.Main
         Scheduler = 3000,
         // 055's frmPrintRecallCard reads and saves the recall card settings (card/SMS/e-mail always, the fallbacks,
         // the letter template) in this group: 070's OpusDBPredef seeds them as group 13000, codes 0-8.
-        PrintRecallCard = 13000
+        PrintRecallCard = 13000,
+        // 007's payment survey (frmPaymentView) reads what is checked from this group: 070 seeds its setting as group 9000.
+        AccountFrmSettings = 9000
     }
 
     [Serializable]
