@@ -89,7 +89,10 @@ namespace OPUS.Main
         StatusViewSettings = RemittanceShownColumns,
         // 007's payment survey (frmPaymentView) keeps what is checked under this name: frmPaymentViewSettings (070 seeds it as
         // group 9000, code 45, "What is checked in frmPaymentView").
-        Value53 = frmPaymentViewSettings
+        Value53 = frmPaymentViewSettings,
+        // 007's frm_StatusSok keeps its shown columns under this name: frm_StatusSokShownColumns (070 seeds it as group 9000,
+        // code 29, "What columns to show in the StatusSok grid").
+        SearchCriteria_ColumnVisibility = frm_StatusSokShownColumns
     }
 
     [Serializable]
