@@ -729,4 +729,88 @@ PROC_ERR:
 
 #End Region
 
+    Private Sub GetLogins()
+        Dim dvUser As DataView
+        Dim drwUser As DataRowView
+
+        dvUser = Instance.MainWebService.GetUserList(True).Tables("User").DefaultView()
+        dvUser.Sort = "FullName ASC"
+        ' This adds an "all" row with UserID 0. Sorting by FullName decides where that row appears
+        ' in the list.
+        drwUser = dvUser.AddNew()
+        drwUser.BeginEdit()
+        drwUser("FullName") = LoadResString(8705)
+        drwUser("UserName") = LoadResString(8705)
+        drwUser("UserID") = 0
+        drwUser.EndEdit()
+
+        cboLogin.Items.Clear()
+        cboLogin.Text = ""
+        cboLogin.DataSource = dvUser
+
+        ' Display the user's name in the combobox and store the user's ID.
+        cboLogin.DisplayMember = "FullName"
+        cboLogin.ValueMember = "UserID"
+
+        If cboLogin.Items.Count > 0 Then
+            ' The current user is the default. Without the AuditLog permission, the combo below is
+            ' disabled, so only that user's entries can be queried.
+            cboLogin.SelectedValue = Instance.ActiveUser.UserID 'Select current as default
+        End If
+
+        'PERMISSION 101  Kvalitetssikring
+        If Not Instance.Permission.HasAccess(Entity.Quality, OPUS.Main.Permission.AuditLog) Then
+            cboLogin.Enabled = False
+        End If
+
+    End Sub
+    Private Sub frmQueryAuditDB_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
+
+        On Error GoTo PROC_ERR
+
+        ' The exclusion lists must be filled before GetAuditEvents runs, because it hides every
+        ' event in _excludedEvents. Iceland and Sweden drop the Norway list. Every other country
+        ' drops the Iceland and Sweden lists.
+        If _opusCountry = OpusCountry.Iceland Then
+            _excludedEvents.AddRange(_includedOnlyIceland)
+            _excludedEvents.AddRange(_includedOnlyNorway)
+        ElseIf _opusCountry = OpusCountry.Sweden Then
+            _excludedEvents.AddRange(_includedOnlySweden)
+            _excludedEvents.AddRange(_includedOnlyNorway)
+        Else
+            _excludedEvents.AddRange(_includedOnlyIceland)
+            _excludedEvents.AddRange(_includedOnlySweden)
+        End If
+
+        Translate()
+        FormatMSDate(cboDato0)
+        FormatMSDate(cboDato1)
+        Call IniTruDBGrid()
+        GetLogins()
+        GetWorkers()
+        GetAuditEvents()
+        GetUserGroups()
+        ' While the audit connection is still in Init state, searching and printing are disabled
+        ' and a warning is shown.
+        If Audit.State = Data.Main.ConnectionState.Init Then
+            ShowWarning(Me, LoadResString(7945))
+            Me.cmdSelect.Enabled = False
+            Me.cmdPrint.Enabled = False
+        Else
+            Audit.Init(AdoCon)
+        End If
+
+        ' This is set last so that combo events raised while the lists are being filled are
+        ' ignored by cboAuditEvents_SelectedIndexChanged.
+        _loaded = True
+
+
+        Exit Sub
+
+PROC_ERR:
+
+        VisErr("frmQueryAuditDB, Load")
+        Err.Clear()
+
+    End Sub
 End Class

@@ -559,6 +559,9 @@ namespace OPUS.Main
         // is free: approving is the single right of an execute-type entity (Yes, as Execute), the linked one the right over all.
         ItemApprove = Yes,
         ItemApprove_Link = All,
+        // 007's audit log query (frmQueryAuditDB) lets only this right choose another user than oneself: no bit is free, the
+        // right over all (All).
+        AuditLog = All,
         // The rights 007's payment screen (InngGiro2) asks for under other names: the Norwegian Lese/Endre/Administrere
         // are Read/Modify/Admin; ReadAccess, Owner, GrantedAll, RootAccess and ListAndPreview are Read, Own, All,
         // FullControl and View; SpecialAccess is the single right of an execute-type entity, Yes (as Execute).
