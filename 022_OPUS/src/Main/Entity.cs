@@ -8,6 +8,8 @@ namespace OPUS.Main
         None = 0,
         // 055's list dialog gives its OK and Cancel buttons no entity ("not applicable").
         NA = None,
+        // 007's import check windows (frmFRImpKontroll) give their buttons the window's own entity: none of their own.
+        This = None,
         Register_Enterprises_Patients = 1,
         Add_Customers = 2,
         Journal_Health = 3,

@@ -562,6 +562,8 @@ namespace OPUS.Main
         // 007's audit log query (frmQueryAuditDB) lets only this right choose another user than oneself: no bit is free, the
         // right over all (All).
         AuditLog = All,
+        // 007's import check windows (frmFRImpKontroll) give their buttons the window's own right: none of their own.
+        Inherit = NotSet,
         // The rights 007's payment screen (InngGiro2) asks for under other names: the Norwegian Lese/Endre/Administrere
         // are Read/Modify/Admin; ReadAccess, Owner, GrantedAll, RootAccess and ListAndPreview are Read, Own, All,
         // FullControl and View; SpecialAccess is the single right of an execute-type entity, Yes (as Execute).
