@@ -217,6 +217,9 @@ Partial Class InngGiro2
         AddHandler Me.cmdPrint.Click, AddressOf cmdPrint_Click
         AddHandler Me.PurringPB.Click, AddressOf PurringPB_Click
         AddHandler Me.cmdExcel.Click, AddressOf cmdExcel_Click
+        ' s8-economy2: the undo of an export (the grid's menu) and the all-providers view.
+        AddHandler Me.mUndoExport.Click, AddressOf mUndoExport_Click
+        AddHandler Me.AlleBehOpt.CheckedChanged, AddressOf AlleBehOpt_CheckedChanged
         OPUS.Global.OpusGlobal.Instance.RegisterRegressPayment = AddressOf RegisterRegressPayment
     End Sub
 #End Region

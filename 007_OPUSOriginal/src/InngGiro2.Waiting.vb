@@ -1,6 +1,7 @@
 ' Left out: members moved unchanged out of InngGiro2.*.vb; they wait for the form that stands nowhere RegBet (register a payment: nothing tells what it saves), for left-out forms (032's frmExportedInvoiceHistory, left out of 032 for Facade.Economy/Facility), for left-out module code (modFaktura's Print*/ValidateInvoiceData, JOURNAL1.pAterforJournal/CreditFeesForCredicare, UpgradeSupport.PasVelg) and for what stands nowhere (ExcelHelper, CheckValidInvoiceData, ContainsIllegalStatus, GetInvoicesMissingOcr, IsOcrSettingEnabled, MenuAction, OPUS.Main.ActiveBusiness, the InvoiceExport controller's row, fee and batch members (GetInvoiceRowsOnInvoiceIDs, HasInvoiceRemainderFee, ExportInvoices, DeleteExportBatch ...)); s7-N: the load path, the option handlers and the due-date change came back.
 ' Re-checked s7-T: GetBlidsAccordingToLicenseProfile (InngGiro2.vb) came back. 30 wait; first errors: AKontoBetPB_Click, TapPB_Click, FullBetPB_Click ...: BC30002 Type 'RegBet' is not defined; AddOcrWhenMissing, CanExportInvoices: BC30451 'GetInvoicesMissingOcr' is not declared; RollbackFeesForCredicare, ListInvoicesWithReminderFees: BC30456 'HasInvoiceRemainderFee' is not a member of 'InvoiceExportController'; HistPB_Click, Elderix: BC30451 'OpenExportedInvoiceHistory' is not declared; mUndoExport_Click: BC30451 'MenuAction' is not declared; DeleteExportSvea: BC30456 'GetExportetBatchGUID' is not a member of 'InvoiceExportController'; 17 more with other first errors.
 ' Re-checked s8-economy: RegBet (written), the payment buttons, the list print and Excel export, PrintReminders/OpenReminder/PurringPB_Click came back (InngGiro2.vb). 16 wait; first errors: OpenExportedInvoiceHistory, mExportSelected_Click: BC30002 'frmExportedInvoiceHistory' (032, left out); GetSelectedInvoices, mExportWithRules_Click, RollbackFeesForCredicare, CreditReminderFee, ListInvoicesWithReminderFees, ExportInvoices, DeleteExportSvea: the InvoiceExport controller's members (GetInvoiceRowsOnInvoiceIDs, HasInvoiceRemainderFee ...) stand nowhere; DV_MouseUp: JOURNAL1.pAterforJournal (JOURNAL1.Gaps.vb); ValidateExportData: modFaktura.ValidateInvoiceData; CanExportInvoices, AddOcrWhenMissing: GetInvoicesMissingOcr; mUndoExport_Click: MenuAction; AlleBehOpt_CheckedChanged: OPUS.Main.ActiveBusiness; Elderix, HistPB_Click, Form_Shown, ReminderQuestion, CredicareRollbackActive call these.
+' Re-checked s8-economy2: the export members came back (InngGiro2.vb; 022 InvoiceExportController's export written over InvoiceAccessor, modFaktura.ValidateInvoiceData, JOURNAL1.CreditFeesForCredicare, InngGiro2.Written.vb's checks). 7 wait: OpenExportedInvoiceHistory, mExportWithRules_Click, mExportSelected_Click: BC30002 'frmExportedInvoiceHistory' (032, left out; its 032 side is another helper's); DV_MouseUp: BC30456 'pAterforJournal' is not a member of 'JOURNAL1' (JOURNAL1.Gaps.vb, issue 37); HistPB_Click, Elderix, Form_Shown call OpenExportedInvoiceHistory.
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Class InngGiro2
@@ -10,10 +11,6 @@ Partial Class InngGiro2
         ' Reload after the dialog closes so changes made to exports show in the list.
         Me.HentData()
     End Sub
-
-
-
-
 
     Private Sub DV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         On Error GoTo ERR_SS_RightClick
@@ -236,31 +233,6 @@ ERR_SS_RightClick:
         Err.Clear()
     End Sub
 
-	Private Function GetSelectedInvoices() As List(Of OPUS.BusinessLogic.Structs.InvoiceData)
-		Dim i As Short
-		Dim InvoiceDatas As New List(Of OPUS.BusinessLogic.Structs.InvoiceData)
-		Dim InvoiceIDListSmarInvoiceCheck As New List(Of Integer)
-		For i = 0 To DV.Rows.Count - 1
-			' A gray row background is how selection is marked here. ElderixSelectGridRows sets the
-			' same color, so both must change together.
-			If DV.Rows(i).DefaultCellStyle.BackColor = System.Drawing.Color.Gray Then
-				' Column 11 holds the invoice id. Rows with an empty id are skipped.
-				If DV.Item(11, i).Value.ToString <> "" Then
-					InvoiceIDListSmarInvoiceCheck.Add(DV.Item(11, i).Value)
-				End If
-			End If
-		Next i
-		Dim DS As DataSet = InvoiceExport.GetInvoiceRowsOnInvoiceIDs(InvoiceIDListSmarInvoiceCheck)
-        Dim Feil As Boolean = False
-        Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
-		For Each R As DataRow In DS.Tables(0).Rows
-			If CheckValidInvoiceData(R, Feil, format) Then
-				InvoiceDatas.Add(New OPUS.BusinessLogic.Structs.InvoiceData(CInt(R.Item("ID")), CInt(R.Item("RID")), CInt(R.Item("PID")), CInt(R.Item("PurreStatus"))))
-			End If
-		Next
-		Return InvoiceDatas
-	End Function
-
 	Private Sub mExportWithRules_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' Business ids follow the active license; with no license the list is empty.
@@ -338,186 +310,6 @@ ERR_SS_RightClick:
             Me.HandleError(ex)
         End Try
     End Sub
-
-    Private Function ValidateExportData(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As Boolean
-        Dim invoiceErrorCheckList = New List(Of Integer)
-        Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
-        For Each Invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
-            Dim pid As Integer = Invoice.pid
-            ' Each patient id is validated once. For example, three invoices for pid 7 and one for
-            ' pid 9 give two validation calls. The first failure shows its text and stops the
-            ' whole export.
-            If invoiceErrorCheckList.Contains(pid) Then Continue For
-            Dim errorText As String = ""
-            ' This uses the _opusGlobal field, not OpusGlobal.Instance(), so the field must be set
-            ' before an export runs.
-            If Not modFaktura.ValidateInvoiceData(pid, format, _opusGlobal.ActiveBusiness.ActorID, errorText) Then
-                UserMessage.ShowWarning(errorText)
-                Return False
-            Else
-                invoiceErrorCheckList.Add(pid)
-            End If
-        Next
-        Return True
-    End Function
-
-    Private Sub RollbackFeesForCredicare(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
-        For Each Invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
-            If InvoiceExport.HasInvoiceRemainderFee(Invoice.invoiceId) Then
-                CreditReminderFee(Invoice.invoiceId)
-            End If
-        Next
-    End Sub
-
-    Private Sub CreditReminderFee(invoiceID As Integer)
-        Dim creditJournalId As Integer = InvoiceExport.GtalsaNixIDForRollbackFees(invoiceID)
-        ' A journal id of -1 means there is nothing to credit for this invoice.
-        If creditJournalId <> -1 Then
-            JOURNAL1.CreditFeesForCredicare(creditJournalId)
-        End If
-    End Sub
-
-    Private Function ListInvoicesWithReminderFees(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As String
-        Dim invoiceNumbers As New List(Of String)()
-        For Each invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
-            If InvoiceExport.HasInvoiceRemainderFee(invoice.invoiceId) Then
-                invoiceNumbers.Add(GetInvoiceNrFromDataRow(InvoiceExport.GetInvoiceRowFromID(invoice.invoiceId)))
-            End If
-        Next
-        ' Invoice numbers are joined by commas. This is an empty string when no invoice has a
-        ' reminder fee.
-        Return String.Join(",", invoiceNumbers)
-    End Function
-
-    Private Sub ExportInvoices(idList As List(Of Integer))
-        Try
-            Dim exportFile As String = ""
-            ' This always exports in the collection agency format with status Registered. Errors
-            ' are shown to the user and not rethrown.
-            InvoiceExport.ExportInvoices(OPUS.BusinessLogic.Enums.ExportFormatEnum.Credicare, "", OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID, OPUS.BusinessLogic.Enums.InvoiceStatusEnum.Registered, idList, exportFile)
-            UserMessage.ShowInformation(String.Format(ProjectResources.FAKTKVIT_HasExported, idList.Count.ToString))
-        Catch ex As Exception
-            UserMessage.ShowError(ex.Message)
-        End Try
-    End Sub
-
-    Private Function CanExportInvoices(businessId As Integer, invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
-        Dim invoicesMissingOcr = GetInvoicesMissingOcr(invoices)
-        ' Settings are read only when some invoice lacks an OCR reference, and they must then
-        ' contain a row.
-        If invoicesMissingOcr.Count <> 0 Then
-            Dim setting As DataTable = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetBusinessSettings(businessId)
-            If Not IsOcrSettingEnabled(CInt(setting.Rows(0).Item("ExportFileType")), businessId) Then
-                Return False
-            End If
-        End If
-        Return True
-    End Function
-
-    Private Sub AddOcrWhenMissing(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
-        ' Nothing is created when OCR is off for the active business.
-        If Not IsOcrEnabled(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID) Then
-            Return
-        End If
-        Dim invoicesMissingOcr = GetInvoicesMissingOcr(invoices)
-        For Each invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoicesMissingOcr
-            CreateOCR(invoice.invoiceId)
-        Next
-    End Sub
-
-
-    ''' <summary>
-    ''' The order is deleted at Svea Finans first. Local data is touched only if that succeeds. On
-    ''' failure the controller's errorMessage is shown and nothing local changes.
-    ''' </summary>
-    Private Sub DeleteExportSvea(ByVal invoiceId As Integer, ByVal businessId As Integer, ByVal row As Integer)
-        If OPUS.UI.General.UserMessage.ShowQuestion(String.Format(ProjectResources.FAKTBET_QuestionUndoExport, "Svea Finans")) = DialogResult.Yes Then
-            Dim errorMessage As String = ""
-            Dim isOrderDeleted = (New OPUS.BusinessLogic.Controllers.SveaFinansController).DeleteOrder(invoiceId, businessId, errorMessage)
-
-            If isOrderDeleted Then
-                Dim export_batch_guid As String = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetExportetBatchGUID(invoiceId)
-                ' With no stored batch GUID, nothing local is undone, and no message or reload
-                ' follows.
-                If Not String.IsNullOrEmpty(export_batch_guid) Then
-                    ' New Guid throws FormatException if the stored text is not a valid GUID.
-                    Dim batch_guid As New Guid(export_batch_guid)
-                    ' This must be read before DeleteExportBatch, because it is looked up by the
-                    ' batch that is about to be removed.
-                    Dim invoiceStatusBeforeExport = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetInvoiceStatusBeforeExport(batch_guid)
-                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.DeleteExportBatch(batch_guid)
-                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.ResetInvoiceStatusAfterBatchDelete(invoiceId, invoiceStatusBeforeExport)
-                    OPUS.UI.General.UserMessage.ShowInformation(ProjectResources.FAKTBET_InvoiceExportUndoed)
-
-                    ' Reloads so the grid shows the restored status.
-                    Me.HentData()
-                End If
-            Else
-                OPUS.UI.General.UserMessage.ShowError(errorMessage)
-            End If
-        End If
-
-    End Sub
-
-    Private Sub mUndoExport_Click(sender As Object, e As System.EventArgs)
-
-        ' The click only records the chosen action in GLBLong. No undo is done here.
-        GLBLong = MenuAction.UndoExport
-
-    End Sub
-
-
-    ''' <summary>
-    ''' CheckedChanged fires for the radio being unchecked too. Acting only on the checked one loads
-    ''' the data once per switch.
-    ''' </summary>
-    Private Sub AlleBehOpt_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
-        If Not eventSender.Checked Then Exit Sub
-        BetAvtPB.Enabled = False
-        cmdExport.Enabled = False
-
-        ' In the all-clinics view, payment plan and export are off. Reminders and TapPB stay
-        ' available only for super users or the business checked below.
-        If Not GlbSuperBin Then
-            TapPB.Enabled = False
-            PurringPB.Enabled = False
-        End If
-        If OpusGlobal.Instance.App.MinorType = OPUS.Main.MinorApplicationType.CareSystemAdmin AndAlso CType(OpusGlobal.Instance.ActiveBusiness, OPUS.Data.Main.Actor).ActorID = OPUS.Main.ActiveBusiness.HelsesekretariatBPCS2 Then
-            'Has access to carry out invoice related tasks (i.e. Betal.avt etc)
-            PurringPB.Enabled = True
-            If OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.AdministerInvoice, OPUS.Main.Permission.ListAndPreview) Then
-                TapPB.Enabled = True
-            End If
-            If GlbExportInvoicePerOrganisationLicense Then
-                ' Export needs GrantedAll together with a connection to the active enterprise, or
-                ' SpecialAccess on its own.
-                If (OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.GrantedAll) And OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser) Or OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.SpecialAccess) Then
-                    cmdExport.Enabled = True
-                Else
-                    cmdExport.Enabled = False
-                End If
-            End If
-        End If
-        ' During Load the radio defaults fire this handler before Loaded is set. The guard stops a
-        ' premature HentData.
-        If Loaded Then HentData()
-    End Sub
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
-
 
     ''' <summary>
     ''' Runs one request from the other module: sets provider and patient scope, marks the given
@@ -597,28 +389,9 @@ ERR_SS_RightClick:
         OpenExportedInvoiceHistory()
     End Sub
 
-    Private Function ReminderQuestion(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As Boolean
-        Dim answer As Boolean = True
-        Dim invoicesWithFeesToRollback As String = ListInvoicesWithReminderFees(invoices)
-        ' With no fees to roll back the user is not asked, and the answer stays True.
-        If invoicesWithFeesToRollback <> "" Then
-            answer = (UserMessage.ShowQuestion(Me, String.Format(ProjectResources.FAKTKVIT_CredicareDoubleFees, invoicesWithFeesToRollback)) = Windows.Forms.DialogResult.Yes)
-        End If
-        Return answer
-    End Function
-
-    Private Function CredicareRollbackActive(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData), settings As DataTable) As Boolean
-        ' A stored rollback setting applies without asking. Otherwise the user decides.
-        If IsRollbackForFeesSet(settings) Then
-            Return True
-        End If
-        Return ReminderQuestion(invoices)
-    End Function
-
     Private Sub Form_Shown(sender As Object, e As EventArgs)
         ' This runs after load, so it overrides any enabling done while the form was set up.
         DisableSveaFinansExport()
         Elderix()
     End Sub
-
 End Class

@@ -985,4 +985,209 @@ ErrorHandler:
 
     End Sub
 
+
+	Private Function GetSelectedInvoices() As List(Of OPUS.BusinessLogic.Structs.InvoiceData)
+		Dim i As Short
+		Dim InvoiceDatas As New List(Of OPUS.BusinessLogic.Structs.InvoiceData)
+		Dim InvoiceIDListSmarInvoiceCheck As New List(Of Integer)
+		For i = 0 To DV.Rows.Count - 1
+			' A gray row background is how selection is marked here. ElderixSelectGridRows sets the
+			' same color, so both must change together.
+			If DV.Rows(i).DefaultCellStyle.BackColor = System.Drawing.Color.Gray Then
+				' Column 11 holds the invoice id. Rows with an empty id are skipped.
+				If DV.Item(11, i).Value.ToString <> "" Then
+					InvoiceIDListSmarInvoiceCheck.Add(DV.Item(11, i).Value)
+				End If
+			End If
+		Next i
+		Dim DS As DataSet = InvoiceExport.GetInvoiceRowsOnInvoiceIDs(InvoiceIDListSmarInvoiceCheck)
+        Dim Feil As Boolean = False
+        Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
+		For Each R As DataRow In DS.Tables(0).Rows
+			If CheckValidInvoiceData(R, Feil, format) Then
+				InvoiceDatas.Add(New OPUS.BusinessLogic.Structs.InvoiceData(CInt(R.Item("ID")), CInt(R.Item("RID")), CInt(R.Item("PID")), CInt(R.Item("PurreStatus"))))
+			End If
+		Next
+		Return InvoiceDatas
+	End Function
+
+    Private Function ValidateExportData(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As Boolean
+        Dim invoiceErrorCheckList = New List(Of Integer)
+        Dim format As OPUS.BusinessLogic.Enums.ExportFormatEnum = GetInvoiceExportFormat()
+        For Each Invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
+            Dim pid As Integer = Invoice.pid
+            ' Each patient id is validated once. For example, three invoices for pid 7 and one for
+            ' pid 9 give two validation calls. The first failure shows its text and stops the
+            ' whole export.
+            If invoiceErrorCheckList.Contains(pid) Then Continue For
+            Dim errorText As String = ""
+            ' This uses the _opusGlobal field, not OpusGlobal.Instance(), so the field must be set
+            ' before an export runs.
+            If Not modFaktura.ValidateInvoiceData(pid, format, _opusGlobal.ActiveBusiness.ActorID, errorText) Then
+                UserMessage.ShowWarning(errorText)
+                Return False
+            Else
+                invoiceErrorCheckList.Add(pid)
+            End If
+        Next
+        Return True
+    End Function
+
+    Private Sub RollbackFeesForCredicare(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
+        For Each Invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
+            If InvoiceExport.HasInvoiceRemainderFee(Invoice.invoiceId) Then
+                CreditReminderFee(Invoice.invoiceId)
+            End If
+        Next
+    End Sub
+
+    Private Sub CreditReminderFee(invoiceID As Integer)
+        Dim creditJournalId As Integer = InvoiceExport.GtalsaNixIDForRollbackFees(invoiceID)
+        ' A journal id of -1 means there is nothing to credit for this invoice.
+        If creditJournalId <> -1 Then
+            JOURNAL1.CreditFeesForCredicare(creditJournalId)
+        End If
+    End Sub
+
+    Private Function ListInvoicesWithReminderFees(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As String
+        Dim invoiceNumbers As New List(Of String)()
+        For Each invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoices
+            If InvoiceExport.HasInvoiceRemainderFee(invoice.invoiceId) Then
+                invoiceNumbers.Add(GetInvoiceNrFromDataRow(InvoiceExport.GetInvoiceRowFromID(invoice.invoiceId)))
+            End If
+        Next
+        ' Invoice numbers are joined by commas. This is an empty string when no invoice has a
+        ' reminder fee.
+        Return String.Join(",", invoiceNumbers)
+    End Function
+
+    Private Sub ExportInvoices(idList As List(Of Integer))
+        Try
+            Dim exportFile As String = ""
+            ' This always exports in the collection agency format with status Registered. Errors
+            ' are shown to the user and not rethrown.
+            InvoiceExport.ExportInvoices(OPUS.BusinessLogic.Enums.ExportFormatEnum.Credicare, "", OPUS.Global.OpusGlobal.Instance().ActiveUser.UserID, OPUS.BusinessLogic.Enums.InvoiceStatusEnum.Registered, idList, exportFile)
+            UserMessage.ShowInformation(String.Format(ProjectResources.FAKTKVIT_HasExported, idList.Count.ToString))
+        Catch ex As Exception
+            UserMessage.ShowError(ex.Message)
+        End Try
+    End Sub
+
+    Private Function CanExportInvoices(businessId As Integer, invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
+        Dim invoicesMissingOcr = GetInvoicesMissingOcr(invoices)
+        ' Settings are read only when some invoice lacks an OCR reference, and they must then
+        ' contain a row.
+        If invoicesMissingOcr.Count <> 0 Then
+            Dim setting As DataTable = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetBusinessSettings(businessId)
+            If Not IsOcrSettingEnabled(CInt(setting.Rows(0).Item("ExportFileType")), businessId) Then
+                Return False
+            End If
+        End If
+        Return True
+    End Function
+
+    Private Sub AddOcrWhenMissing(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData))
+        ' Nothing is created when OCR is off for the active business.
+        If Not IsOcrEnabled(OPUS.Global.OpusGlobal.Instance().ActiveBusiness.ActorID) Then
+            Return
+        End If
+        Dim invoicesMissingOcr = GetInvoicesMissingOcr(invoices)
+        For Each invoice As OPUS.BusinessLogic.Structs.InvoiceData In invoicesMissingOcr
+            CreateOCR(invoice.invoiceId)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The order is deleted at Svea Finans first. Local data is touched only if that succeeds. On
+    ''' failure the controller's errorMessage is shown and nothing local changes.
+    ''' </summary>
+    Private Sub DeleteExportSvea(ByVal invoiceId As Integer, ByVal businessId As Integer, ByVal row As Integer)
+        If OPUS.UI.General.UserMessage.ShowQuestion(String.Format(ProjectResources.FAKTBET_QuestionUndoExport, "Svea Finans")) = DialogResult.Yes Then
+            Dim errorMessage As String = ""
+            Dim isOrderDeleted = (New OPUS.BusinessLogic.Controllers.SveaFinansController).DeleteOrder(invoiceId, businessId, errorMessage)
+
+            If isOrderDeleted Then
+                Dim export_batch_guid As String = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetExportetBatchGUID(invoiceId)
+                ' With no stored batch GUID, nothing local is undone, and no message or reload
+                ' follows.
+                If Not String.IsNullOrEmpty(export_batch_guid) Then
+                    ' New Guid throws FormatException if the stored text is not a valid GUID.
+                    Dim batch_guid As New Guid(export_batch_guid)
+                    ' This must be read before DeleteExportBatch, because it is looked up by the
+                    ' batch that is about to be removed.
+                    Dim invoiceStatusBeforeExport = OPUS.BusinessLogic.Facade.Economy.InvoiceExport.GetInvoiceStatusBeforeExport(batch_guid)
+                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.DeleteExportBatch(batch_guid)
+                    OPUS.BusinessLogic.Facade.Economy.InvoiceExport.ResetInvoiceStatusAfterBatchDelete(invoiceId, invoiceStatusBeforeExport)
+                    OPUS.UI.General.UserMessage.ShowInformation(ProjectResources.FAKTBET_InvoiceExportUndoed)
+
+                    ' Reloads so the grid shows the restored status.
+                    Me.HentData()
+                End If
+            Else
+                OPUS.UI.General.UserMessage.ShowError(errorMessage)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub mUndoExport_Click(sender As Object, e As System.EventArgs)
+
+        ' The click only records the chosen action in GLBLong. No undo is done here.
+        GLBLong = MenuAction.UndoExport
+
+    End Sub
+
+    ''' <summary>
+    ''' CheckedChanged fires for the radio being unchecked too. Acting only on the checked one loads
+    ''' the data once per switch.
+    ''' </summary>
+    Private Sub AlleBehOpt_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+        If Not eventSender.Checked Then Exit Sub
+        BetAvtPB.Enabled = False
+        cmdExport.Enabled = False
+
+        ' In the all-clinics view, payment plan and export are off. Reminders and TapPB stay
+        ' available only for super users or the business checked below.
+        If Not GlbSuperBin Then
+            TapPB.Enabled = False
+            PurringPB.Enabled = False
+        End If
+        If OpusGlobal.Instance.App.MinorType = OPUS.Main.MinorApplicationType.CareSystemAdmin AndAlso CType(OpusGlobal.Instance.ActiveBusiness, OPUS.Data.Main.Actor).ActorID = OPUS.Main.ActiveBusiness.HelsesekretariatBPCS2 Then
+            'Has access to carry out invoice related tasks (i.e. Betal.avt etc)
+            PurringPB.Enabled = True
+            If OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.AdministerInvoice, OPUS.Main.Permission.ListAndPreview) Then
+                TapPB.Enabled = True
+            End If
+            If GlbExportInvoicePerOrganisationLicense Then
+                ' Export needs GrantedAll together with a connection to the active enterprise, or
+                ' SpecialAccess on its own.
+                If (OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.GrantedAll) And OPUS.Global.OPUSPermission.IsActiveEnterpriseConnectedToActiveUser) Or OpusGlobal.Instance.Permission.HasAccess(OPUS.Main.Entity.ExportInvoice, OPUS.Main.Permission.SpecialAccess) Then
+                    cmdExport.Enabled = True
+                Else
+                    cmdExport.Enabled = False
+                End If
+            End If
+        End If
+        ' During Load the radio defaults fire this handler before Loaded is set. The guard stops a
+        ' premature HentData.
+        If Loaded Then HentData()
+    End Sub
+
+    Private Function ReminderQuestion(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData)) As Boolean
+        Dim answer As Boolean = True
+        Dim invoicesWithFeesToRollback As String = ListInvoicesWithReminderFees(invoices)
+        ' With no fees to roll back the user is not asked, and the answer stays True.
+        If invoicesWithFeesToRollback <> "" Then
+            answer = (UserMessage.ShowQuestion(Me, String.Format(ProjectResources.FAKTKVIT_CredicareDoubleFees, invoicesWithFeesToRollback)) = Windows.Forms.DialogResult.Yes)
+        End If
+        Return answer
+    End Function
+
+    Private Function CredicareRollbackActive(invoices As List(Of OPUS.BusinessLogic.Structs.InvoiceData), settings As DataTable) As Boolean
+        ' A stored rollback setting applies without asking. Otherwise the user decides.
+        If IsRollbackForFeesSet(settings) Then
+            Return True
+        End If
+        Return ReminderQuestion(invoices)
+    End Function
 End Class

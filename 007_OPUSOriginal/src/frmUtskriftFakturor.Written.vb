@@ -18,3 +18,17 @@ Partial Friend Class frmUtskriftFakturor
         InitializeComponent()
     End Sub
 End Class
+
+' Written from its callers (frmUtskriftFakturor's export to Svea Finans, s8-economy2): the invoice export it calls unqualified,
+' 022's controller that Facade.Economy.InvoiceExport holds (as InngGiro2's), and the actor type it compares a customer's with.
+Partial Friend Class frmUtskriftFakturor
+    Private ReadOnly Property InvoiceExport As OPUS.BusinessLogic.Controllers.InvoiceExportController
+        Get
+            Return OPUS.BusinessLogic.Facade.Economy.InvoiceExport
+        End Get
+    End Property
+
+    Private Enum ActorTypeEnum
+        PATIENT = OPUS.Data.Main.ActorType.Patient
+    End Enum
+End Class

@@ -446,6 +446,16 @@ namespace OPUS.Main
     /// 65: Service.OKToOpenBalance checks them) and 5 (the due date) are named by Balanse's callers; no file gives the
     /// other three, so they take the next free values after 6.
     /// </summary>
+    /// <summary>
+    /// Written from its reader (007's InngGiro2: the care system's administration business may do the invoice tasks in the
+    /// all-providers view): the business's ActorID. No file gives it; 0 is no business's ActorID, so no business is taken
+    /// for it until one is given here.
+    /// </summary>
+    public enum ActiveBusiness
+    {
+        HelsesekretariatBPCS2 = 0
+    }
+
     public enum BalanceLoadType : short
     {
         InitialBalance = 3,

@@ -7,7 +7,7 @@ using OPUS.BusinessLogic.Entities;
 
 namespace OPUS.BusinessLogic.Controllers
 {
-    public class InvoiceExportController
+    public partial class InvoiceExportController
     {
         private readonly InvoiceAccessor _accessor = new InvoiceAccessor();
 
