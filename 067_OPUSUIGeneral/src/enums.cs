@@ -308,7 +308,9 @@ namespace OPUS.UI.General
 		// 007's outstanding invoices (Utestående) print their grid with it: a plain report, the Standard profile.
 		Printout = Standard,
 		// 006's DeviationViewModel prints a journal line's deviation report (rptDeviationReport) with it: a plain report, the Standard profile.
-		AReport = Standard
+		AReport = Standard,
+		// 007's payment survey (frmPaymentView) prints its grid (rptTurnover) with it: a plain report, the Standard profile.
+		OpenDocument = Standard
 	}
 
 	/// <summary>

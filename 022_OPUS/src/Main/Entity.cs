@@ -8,6 +8,8 @@ namespace OPUS.Main
         None = 0,
         // 055's list dialog gives its OK and Cancel buttons no entity ("not applicable").
         NA = None,
+        // 007's import check windows (frmFRImpKontroll) give their buttons the window's own entity: none of their own.
+        This = None,
         Register_Enterprises_Patients = 1,
         Add_Customers = 2,
         Journal_Health = 3,
@@ -872,6 +874,9 @@ namespace OPUS.Main
         JournalChangeAutoReader = 1535,
         OpusTfr = 1536,
         Jr_Note_P = 1537,
-        Jr_Note_U = 1538
+        Jr_Note_U = 1538,
+        // 007's outstanding survey (Utestående.SetPermissions, s8-economy2) opens its selection with the approval rights of
+        // Order; no seed or upgrade step registers it: new (a number well clear of the last one).
+        Order = 1539
     }
 }

@@ -471,14 +471,28 @@ namespace OPUS.Main
     /// <summary>
     /// Written from its readers: the initial-balance menus of 056's main window hand 018's UIDental.OpenInitialBalance one
     /// of these, which 007's Service.OpenInitialBalance passes on as the classic Balanse form's load type (a Short). The
-    /// Balanse form's own load types 3 (saved at once in Swedish) and 5 (the due date) are named by its callers; no file
-    /// gives these, so they take the next free values after 5.
+    /// load types 3 (the initial balance, saved at once with the first language index), 4 and 6 (the incoming qualifying amount under and over
+    /// 65: Service.OKToOpenBalance checks them) and 5 (the due date) are named by Balanse's callers; no file gives the
+    /// other three, so they take the next free values after 6.
     /// </summary>
+    /// <summary>
+    /// Written from its reader (007's InngGiro2: the care system's administration business may do the invoice tasks in the
+    /// all-providers view): the business's ActorID. No file gives it; 0 is no business's ActorID, so no business is taken
+    /// for it until one is given here.
+    /// </summary>
+    public enum ActiveBusiness
+    {
+        HelsesekretariatBPCS2 = 0
+    }
+
     public enum BalanceLoadType : short
     {
-        TVR2008 = 6,
-        InheritedBalance2 = 7,
-        ForTVR2008 = 8
+        InitialBalance = 3,
+        InitialQualifyingAmount = 4,
+        InitialQualifyingAmount65 = 6,
+        TVR2008 = 7,
+        InheritedBalance2 = 8,
+        ForTVR2008 = 9
     }
 
     public enum OpusWindowType
@@ -584,6 +598,15 @@ namespace OPUS.Main
         // 055's SchedulerUI.Form_KeyUp (Shift+F3) shows the bookings' amounts with this right; no right of that name stands
         // anywhere and no bit is free: the money colouring, which this version's form hides, asks for full control.
         Money = FullControl,
+        // 007's outstanding survey (Utestående.SetPermissions) asks an order's item approval and its linked approval; no bit
+        // is free: approving is the single right of an execute-type entity (Yes, as Execute), the linked one the right over all.
+        ItemApprove = Yes,
+        ItemApprove_Link = All,
+        // 007's audit log query (frmQueryAuditDB) lets only this right choose another user than oneself: no bit is free, the
+        // right over all (All).
+        AuditLog = All,
+        // 007's import check windows (frmFRImpKontroll) give their buttons the window's own right: none of their own.
+        Inherit = NotSet,
         // The rights 007's payment screen (InngGiro2) asks for under other names: the Norwegian Lese/Endre/Administrere
         // are Read/Modify/Admin; ReadAccess, Owner, GrantedAll, RootAccess and ListAndPreview are Read, Own, All,
         // FullControl and View; SpecialAccess is the single right of an execute-type entity, Yes (as Execute).
