@@ -225,64 +225,6 @@ namespace OPUS.UI.Dental
         }
 
         /// <summary>
-        /// Kallar på metoden som skickar in statistiska besök. V4.
-        /// </summary>
-        internal void SubmitStatisticalVisits_V4(DataView dataView)
-        {
-            // An empty view returns before the status window is created.
-            if (dataView.Count < 1)
-            {
-                return;
-            }
-
-            OPUS.UI.General.frmSynchronousStatusInfo synchStatus = new General.frmSynchronousStatusInfo(1);
-            synchStatus.Show();
-            try
-            {
-                foreach (System.Data.DataRowView rowToSubmit in dataView)
-                {
-                    // int.Parse throws when SeStatisticalVisitID is not a plain integer.
-                    DataSet ds = GetStatisticalVisitsToSubmit_V4(int.Parse(rowToSubmit["SeStatisticalVisitID"].ToString()));
-                    // A visit whose lookup gives no rows in the first table is skipped without a
-                    // message.
-                    if (ds.Tables[0].Rows.Count > 0)
-                    {
-                        SystemGlobal.Instance().DentalWebService.TandenStatisticalVisitRequest_V4(rowToSubmit, ds);
-                    }
-                }
-                synchStatus.Close();
-            }
-            catch (Exception error)
-            {
-                // The status window is closed on both paths before the error is passed on.
-                synchStatus.Close();
-                throw error;
-            }
-        }
-
-        /// <summary>
-        /// Anropar metoden som plockar fram svarsmeddelanden avseende inskickade begäran.
-        /// </summary>
-        public DataSet TandenGetSubmitClaimResponse_V4(int businessID)
-        {
-            return SystemGlobal.Instance().DentalWebService.TandenGetSubmitClaimResponse_V4(businessID);
-        }
-
-        /// <summary>
-        /// Anropar metoden för Försäkringskassans uundandragliga kontroll av systemintegritet mm, enligt V4
-        /// </summary>
-        public Guid TandenTestRoundTrip_V4(string organizationNo, string clinicID, string dentistID)
-        {
-            // An active business with a positive ActorID is required. Otherwise Guid.Empty is
-            // returned and nothing is sent.
-            if (SystemGlobal.Instance().ActiveBusiness.ActorID > 0)
-            {
-                return SystemGlobal.Instance().DentalWebService.TandenTestRoundTrip_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNo, clinicID, dentistID);
-            }
-            return Guid.Empty;
-        }
-
-        /// <summary>
         /// Anropar metoden som hanterar inskickade abonnemang.
         /// </summary>
         public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)

@@ -614,5 +614,56 @@ string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount,
         {
             return OpusGlobal.Instance().DentalWebService.TandenGetMessage_V5(businessID, organizationNo, clinicID);
         }
+
+        /// <summary>
+        /// Submit statistik
+        /// </summary>
+        internal void SubmitStatisticalVisits_V5(System.Data.DataView dataView)
+        {
+            // An empty view returns at once, so the status form is never shown.
+            if (dataView.Count < 1)
+            {
+                return;
+            }
+            frmSynchronousStatusInfo fr = new frmSynchronousStatusInfo(1);
+            fr.Show();
+            try
+            {
+                foreach (System.Data.DataRowView dataViewRow in dataView)
+                {
+                    System.Data.DataSet ds = GetStatisticalVisitsToSubmit_V5(int.Parse(dataViewRow["SeStatisticalVisitID"].ToString()));
+                    // Visits with no rows to submit are skipped. Visits sent before a failure stay
+                    // sent.
+                    if (ds.Tables[0].Rows.Count > 0)
+                        OpusGlobal.Instance().DentalWebService.TandenStatisticalVisitRequest_V5(dataViewRow, ds);
+                }
+                fr.Close();
+            }
+            catch (Exception ex)
+            {
+                // The status form is closed before rethrowing so it does not stay open after a
+                // failure.
+                fr.Close();
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Test connectivity
+        /// </summary>
+        /// <returns></returns>
+        public Guid TandenTestConnectivity_V5(string organizationNo)
+        {
+            // Guid.Empty is returned when no customer of type FKSEClaimREQ is selected, and no
+            // request is made.
+            if (OpusGlobal.Instance().CheckIfCustomerIsSelected(ActorType.FKSEClaimREQ))
+            {
+                return OpusGlobal.Instance().DentalWebService.TandenTestConnectivity_V5(OpusGlobal.Instance().ActiveBusiness.ActorID, organizationNo);
+            }
+            else
+            {
+                return System.Guid.Empty;
+            }
+        }
     }
 }

@@ -171,40 +171,6 @@ namespace OPUS.UI.Dental
             }
         }
 
-        internal void SubmitStatisticalVisits_V6(DataView dataView)
-        {
-            DataSet ds;
-            // An empty view returns before the status window is created.
-            if (dataView.Count < 1)
-                return;
-
-            frmSynchronousStatusInfo thold = new frmSynchronousStatusInfo(1);
-            thold.Show();
-
-            try
-            {
-                foreach (DataRowView drv in dataView)
-                {
-                    // SeStatisticalVisitID is parsed from its string form, so DBNull or a
-                    // non-numeric value throws and ends the loop. Visits before it have already
-                    // been sent.
-                    ds = GetStatisticalVisitsToSubmit_V6(int.Parse(drv["SeStatisticalVisitID"].ToString()));
-                    // Visits whose lookup returns no rows are skipped without notice.
-                    if (ds.Tables[0].Rows.Count > 0)
-                        _opusGlb.DentalWebService.TandenStatisticalVisitRequest_V6(drv, ds);
-                }
-
-                thold.Close();
-            }
-            catch (Exception ex)
-            {
-                // The status window is closed on failure too, so it never stays open after an
-                // exception.
-                thold.Close();
-                throw (ex);
-            }
-        }
-
         /// <summary>
         /// This method checks the XML against the XSD schema and then validates the claim.
         /// </summary>

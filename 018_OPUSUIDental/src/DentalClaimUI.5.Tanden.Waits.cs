@@ -13,35 +13,6 @@ namespace OPUS.UI.Dental
 {
     public partial class UISeTVR2008 : BaseUI
     {
-        /// <summary>
-        /// Same flow as the statistical visit submission above, using the V8 service calls.
-        /// </summary>
-        internal void SubmitStatisticalVisits_V8(DataView dataView)
-        {
-            if (dataView.Count < 1) return;
-            var fc = new frmSynchronousStatusInfo(1);
-            fc.Show();
-            try
-            {
-                foreach (DataRowView dr in dataView)
-                {
-                    var ds = GetStatisticalVisitsToSubmit_V8(int.Parse(dr["SeStatisticalVisitID"].ToString()));
-                    if (ds.Tables[0].Rows.Count > 0)
-                        _opusGlb.DentalWebService.TandenStatisticalVisitRequest_V8(dr, ds);
-                }
-                fc.Close();
-            }
-            catch (Exception ex)
-            {
-                fc.Close();
-                throw ex;
-            }
-        }
-
-        public DataSet ProcessDentalCareContractResponses_V8(int businessID, string clinicID)
-        {
-            return _opusGlb.DentalWebService.ProcessDentalCareContractResponses_V8(businessID, clinicID);
-        }
 
         /// <summary>
         /// Stamps clinic, provider, tooth, ATB/STB and high-cost values onto the first
@@ -148,41 +119,6 @@ namespace OPUS.UI.Dental
                 // the null check never skips the close.
                 if (null != fc) fc.Close();
             }
-        }
-
-        /// <summary>
-        /// Sends each selected statistical visit one by one. An empty view returns before the
-        /// status form is shown.
-        /// </summary>
-        internal void SubmitStatisticalVisits_V7(DataView dataView)
-        {
-            if (dataView.Count < 1) return;
-            var fc = new frmSynchronousStatusInfo(1);
-            fc.Show();
-            try
-            {
-                foreach (DataRowView dr in dataView)
-                {
-                    // The visit is reloaded by its ID rather than taken from the view. A visit
-                    // whose reload has no rows is skipped without an error.
-                    var ds = GetStatisticalVisitsToSubmit_V7(int.Parse(dr["SeStatisticalVisitID"].ToString()));
-                    if (ds.Tables[0].Rows.Count > 0)
-                        _opusGlb.DentalWebService.TandenStatisticalVisitRequest_V7(dr, ds);
-                }
-                // The status form is closed on both the success and the failure path, so a failing
-                // request never leaves it open.
-                fc.Close();
-            }
-            catch (Exception ex)
-            {
-                fc.Close();
-                throw ex;
-            }
-        }
-
-        public DataSet TandenGetSubmitClaimResponse_V7(int businessID)
-        {
-            return _opusGlb.DentalWebService.TandenGetSubmitClaimResponse_V7(businessID);
         }
 
         /// <summary>

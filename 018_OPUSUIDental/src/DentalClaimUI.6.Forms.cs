@@ -44,26 +44,6 @@ namespace OPUS.UI.Dental
 			return new frmSubscription2008List();
 		}
 
-		public Form GetTVRListForm(bool isStatisticalVisitMode = false, string clinicID = "", bool isStartedFromElderix = false)
-		{
-			frmTVR2008List tvrList = null;
-			// clinicID is used only in statistical visit mode.
-			if (isStatisticalVisitMode)
-				tvrList = new frmTVR2008List(clinicID);
-			else
-				tvrList = new frmTVR2008List();
-			tvrList.IsStartedFromElderix = isStartedFromElderix;
-			return tvrList;
-		}
-
-		public void OpenTVR2008List(Form mdiparent)
-		{
-			frmTVR2008List tvrlst = new frmTVR2008List();
-			tvrlst.MdiParent = mdiparent;
-			tvrlst.Show();
-			
-		}
-
 		public void OpenCertificateList(Form parentForm)
 		{
 			// Measurement is paused while the modal list is open, so time spent in the dialog is

@@ -177,6 +177,26 @@ namespace OPUS.UI.Dental
 			tvr.MdiParent  = mdiparent;
 			return tvr.ShowDialog();
 		}
+
+		public Form GetTVRListForm(bool isStatisticalVisitMode = false, string clinicID = "", bool isStartedFromElderix = false)
+		{
+			frmTVR2008List tvrList = null;
+			// clinicID is used only in statistical visit mode.
+			if (isStatisticalVisitMode)
+				tvrList = new frmTVR2008List(clinicID);
+			else
+				tvrList = new frmTVR2008List();
+			tvrList.IsStartedFromElderix = isStartedFromElderix;
+			return tvrList;
+		}
+
+		public void OpenTVR2008List(Form mdiparent)
+		{
+			frmTVR2008List tvrlst = new frmTVR2008List();
+			tvrlst.MdiParent = mdiparent;
+			tvrlst.Show();
+			
+		}
 	}
 
 

@@ -398,5 +398,31 @@ namespace OPUS.UI.Dental
         {
             return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V3(businessID, clinicID, requestID);
         }
+
+        internal void SubmitStatisticalVisits(DataView dataView)
+        {
+            // An empty view returns at once, without a progress window.
+            if (dataView.Count < 1)
+                return;
+            frmSynchronousStatusInfo ssi = new frmSynchronousStatusInfo(1);
+            ssi.Show();
+            try
+            {
+                foreach (DataRowView dr in dataView)
+                {
+                    // Each visit is reloaded by its SeStatisticalVisitID and sent only if the
+                    // first table of the result has rows.
+                    DataSet dsToValidate = GetStatisticalVisitsToSubmit(int.Parse(dr["SeStatisticalVisitID"].ToString()));
+                    if (dsToValidate.Tables[0].Rows.Count > 0)
+                        OpusGlobal.Instance().DentalWebService.TandenStatisticalVisitRequest_V3(dr, dsToValidate);
+                }
+                ssi.Close();
+            }
+            catch (Exception ex)
+            {
+                ssi.Close();
+                throw ex;
+            }
+        }
     }
 }

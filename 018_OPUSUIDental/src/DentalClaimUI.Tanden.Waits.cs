@@ -57,21 +57,6 @@ public partial class UISeTVR2008 : BaseUI
         return OpusGlobal.Instance().DentalWebService.GetSeFKResponseMessageByID(SeFKResponseMessageID);
     }
 
-    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
-    {
-        return OpusGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V2(businessID, clinicID);
-    }
-
-    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, System.Guid requestID)
-    {
-        return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V2(businessID, clinicID, requestID);
-    }
-
-    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID)
-    {
-        return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V2(businessID, clinicID);
-    }
-
     public object ValidateRequest_V2(DataSet dsClaim, int noOfATBUsage, decimal ATBAmount, bool setTeeth, int teethCount, int untreatedTeehCount, bool resetHighCost, bool setPlannedTreatmentDate,
         DateTime plannedTreatmentDate, FKClaimMode claimMode, Form parent, bool showValidatedOkMsg)
     {

@@ -408,5 +408,20 @@ public partial class UISeTVR2008 : BaseUI
 
         return null;
     }
+
+    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
+    {
+        return OpusGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V2(businessID, clinicID);
+    }
+
+    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, System.Guid requestID)
+    {
+        return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V2(businessID, clinicID, requestID);
+    }
+
+    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID)
+    {
+        return OpusGlobal.Instance().DentalWebService.ProcessClaimResponses_V2(businessID, clinicID);
+    }
     }
 }

@@ -16,8 +16,6 @@ namespace OPUS.UI.Dental
             this.btnFKFileStatusInfo.Click += new System.EventHandler(this.btnFKFileStatusInfo_Click);
             // frmTVR2008.2.Designer.cs line 910
             this.btnAttachment.Click += new System.EventHandler(this.btnAttachment_Click);
-            // frmTVR2008.2.Designer.cs line 923
-            this.cmdGetMessage.Click += new System.EventHandler(this.cmdGetMessage_Click);
             // frmTVR2008.2.Designer.cs line 936
             this.cmdSuperValidateTVR.Click += new System.EventHandler(this.cmdSuperValidateTVR_Click);
             // frmTVR2008.2.Designer.cs line 949

@@ -915,6 +915,7 @@ namespace OPUS.UI.Dental {
             this.cmdGetMessage.Text = "Sök efter svar från FK";
             this.cmdGetMessage.UseVisualStyleBackColor = false;
             this.cmdGetMessage.Visible = false;
+            this.cmdGetMessage.Click += new System.EventHandler(this.cmdGetMessage_Click);
             // 
             // cmdSuperValidateTVR
             // 

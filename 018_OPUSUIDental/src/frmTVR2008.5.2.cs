@@ -546,5 +546,86 @@ namespace OPUS.UI.Dental
 
             return result;
         }
+
+        private void TandenGetMessageAndProcessClaimResponses(Guid requestID, int businessID, string orgNo, string clinicID, ref FKResponseResultType result)
+        {
+            // An FKServiceVersion not listed here leaves result unchanged and processes nothing.
+            switch (_opusGlb.App.FKServiceVersion)
+            {
+                case FKServiceVersion.FKServiceVersionFi52:
+                    result = _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V2(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi521SP1:
+                    result = _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V3(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi524SP1:
+                    result = _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V4(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi4250:
+                    result = _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V5(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi610:
+                    result = _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V6(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi74:
+                    result = _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V7(businessID, clinicID, requestID);
+                    break;
+                case FKServiceVersion.FKServiceVersionFi80:
+                    result = _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicID, ((Actor)_opusGlb.ActiveBusiness).ActorID, requestID, true);
+                    _uiTVR2008Dental.ProcessClaimResponses_V8(businessID, clinicID, requestID);
+                    break;
+            }
+        }
+
+        private void GetMessage()
+        {
+            if (!_claim.HasClaim)
+            {
+                return;
+            }
+            if (_claim.RequestID == Guid.Empty)
+            {
+                return;
+            }
+            FKResponseResultType previousResult = _claim.FKResponseResultType;
+            // A claim that was submitted and already has an accepted answer is not fetched again,
+            // which keeps the stored answer from being overwritten.
+            if (_claim.SubmittedDate > DateTime.MinValue)
+            {
+                if (previousResult == FKResponseResultType.Accepted || previousResult == FKResponseResultType.AcceptedWithSuspicion)
+                {
+                    UserMessage.ShowWarning("Det finns redan ett godkänt svar på denna begäran!\nSvar kommer inte att hämtas på nytt.");
+                    return;
+                }
+            }
+
+            Cursor = Cursors.WaitCursor;
+
+            Guid tempRequestID = _claim.RequestID;
+            int tandvardsIntygsID = _claim.SeClaimMessageID;
+            int businessID = ((Actor)_opusGlb.ActiveBusiness).ActorID;
+            string orgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
+            string clinicID = ((BusinessBase)_opusGlb.ActiveBusiness).ClinicNo;
+
+            // The first call passes false and only reads the current result. The full fetch and
+            // response processing run only when the result differs from what is stored.
+            var result = TandenGetMessage(tempRequestID, orgNo, clinicID);
+
+            // if updated answer from fk
+            if (result != previousResult)
+            {
+                TandenGetMessageAndProcessClaimResponses(tempRequestID, businessID, orgNo, clinicID, ref result);
+
+                // Process the claimed response
+                // Update the form using the newly arrived claimresponse
+                fillFormData(tandvardsIntygsID);
+            }
+        }
     }
 }

@@ -667,5 +667,20 @@ namespace OPUS.UI.Dental
             }
             SaveValidatedClaimRequest_V8(true, true);
         }
+
+        private void cmdGetMessage_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                GetMessage();
+                this.Cursor = Cursors.Default;
+            }
+            catch (Exception ex)
+            {
+                // The cursor is reset on both paths, since GetMessage may leave it changed.
+                this.Cursor = Cursors.Default;
+                this.HandleError(ex);
+            }
+        }
     }
 }

@@ -354,5 +354,100 @@ namespace OPUS.UI.Dental
             }
         }
 
+
+        /// <summary>
+        /// The order matters: messages are fetched from the agency first, then the stored responses
+        /// are processed, and only then are the claim, payment and statistical-visit grids reloaded
+        /// so they show the processed results.
+        /// </summary>
+        private void updateFromFK()
+        {
+            PerformanceLogger.Instance.LogPerformance("Update from SIO", "Start", "updateFromFK");
+
+            OpusGlobal global = OpusGlobal.Instance();
+            int ActorID = ((Actor)global.ActiveBusiness).ActorID;
+            string orgNo = ((MainActor)global.ActiveBusiness).OrgNo;
+            string clinicNo = ((BusinessBase)global.ActiveBusiness).ClinicNo;
+
+            if (global.App.FKServiceVersion == FKServiceVersion.Jan2016)
+            {                    
+                _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+                _uiTVR2008Dental.ProcessClaimResponses_V2(ActorID, clinicNo);
+            }
+            else if (global.App.FKServiceVersion == FKServiceVersion.Mar2016)
+            {
+                _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+                _uiTVR2008Dental.ProcessClaimResponses_V3(ActorID, clinicNo);
+            }
+            else if (global.App.FKServiceVersion == FKServiceVersion.Jan2018)
+            {
+                _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+                _uiTVR2008Dental.ProcessClaimResponses_V4(ActorID, clinicNo);
+            }
+            else if (global.App.FKServiceVersion == FKServiceVersion.Jan2021)
+            {
+                PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
+                _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+                PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
+                _uiTVR2008Dental.ProcessClaimResponses_V5(ActorID, clinicNo); 
+            }
+			else if (global.App.FKServiceVersion == FKServiceVersion.Apr2024)
+			{
+				PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
+				_uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+				PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
+				_uiTVR2008Dental.ProcessClaimResponses_V6(ActorID, clinicNo);
+			}
+			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV2)
+			{
+				PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
+				_uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+				PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
+				_uiTVR2008Dental.ProcessClaimResponses_V7(ActorID, clinicNo);
+			}
+			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV3)
+			{
+				PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
+				_uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
+				PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
+				_uiTVR2008Dental.ProcessClaimResponses_V8(ActorID, clinicNo);
+			}
+
+			PerformanceLogger.Instance.LogPerformance("Display results", "Start", "updateFromFK");
+			fillFormData();
+            FillPaymentList();
+
+            //Statistical Visit
+            fillFormDataStatisticalVisit(clinicNo);
+
+            // Column visibility is reapplied after the reload so it matches the selected radio
+            // button.
+            checkActiveBusiness();
+            ToggleGidColumns();
+        }
+
+		/// <summary>
+		/// Request for information about claim status.
+		/// Information is updated in the database.
+		/// The grid is populated.
+		/// </summary>
+		/// <param name="sender"></param>
+		/// <param name="e"></param>
+		private void btnGetMessage_Click(object sender, EventArgs e)
+        {
+            Cursor = Cursors.WaitCursor;
+            try
+            {
+                updateFromFK();
+
+                Cursor = Cursors.Default;
+            }
+            catch (Exception ex)
+            {
+                Cursor = Cursors.Default;
+                HandleError(ex);
+            }
+
+        }
     }
 }

@@ -441,5 +441,33 @@ namespace OPUS.UI.Dental
             }
             base.Dispose(disposing);
         }
+
+        private void submitStatisticalVisits()
+        {
+            //startup
+            DataView dvStatisticalVisits = (DataView)gridStatisticalVisits.DataSource;
+            dvStatisticalVisits.RowFilter = "Submitted = False";
+            PerformanceLogger.Instance.LogPerformance("Send to SIO", "Start", "submitStatisticalVisits");
+            _uiTVR2008Dental.SubmitStatisticalVisits(dvStatisticalVisits);
+
+            //display results
+            PerformanceLogger.Instance.LogPerformance("Display results", "Start", "submitStatisticalVisits");
+            fillFormDataStatisticalVisit(_clinicNo);
+
+        }
+
+        private void btnSubmitStatisticalVisits_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                PerformanceLogger.Instance.FeatureStarted("Submit county statistics", "btnSubmitStatisticalVisits_Click");
+                submitStatisticalVisits();
+                PerformanceLogger.Instance.FeatureEnded("btnSubmitStatisticalVisits_Click");
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);                
+            }
+        }
     }
 }

@@ -8,8 +8,6 @@ namespace OPUS.UI.Dental
         {
             // frmTVR2008List.8.cs line 162
             this.gridTVRRows.CellFormatting += new System.Windows.Forms.DataGridViewCellFormattingEventHandler(this.gridTVRRows_CellFormatting);
-            // frmTVR2008List.8.cs line 192
-            this.btnGetMessage.Click += new System.EventHandler(this.btnGetMessage_Click);
             // frmTVR2008List.8.cs line 266
             this.btnHandlePayment.Click += new System.EventHandler(this.btnHandlePayment_Click);
             // frmTVR2008List.8.cs line 291
@@ -22,8 +20,6 @@ namespace OPUS.UI.Dental
             this.mnuRollbackItem.Click += new System.EventHandler(this.mnuRollbackItem_Click);
             // frmTVR2008List.8.cs line 463
             this.mnuSetClaimID.Click += new System.EventHandler(this.mnuSetClaimID_Click);
-            // frmTVR2008List.8.cs line 471
-            this.mnuGetClaimID.Click += new System.EventHandler(this.mnuGetClaimID_Click);
             // frmTVR2008List.8.cs line 493
             this.mnuEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
             // frmTVR2008List.8.cs line 514
@@ -34,8 +30,6 @@ namespace OPUS.UI.Dental
             this.mnuMarkAsReady.Click += new System.EventHandler(this.mnuMarkAsReady_Click);
             // frmTVR2008List.8.cs line 745
             this.mnuMarkAsNotReady.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
-            // frmTVR2008List.8.cs line 825
-            this.btnSubmitStatisticalVisits.Click += new System.EventHandler(this.btnSubmitStatisticalVisits_Click);
             // frmTVR2008List.8.cs line 877
             this.mnuPreAssessment.Opening += new System.ComponentModel.CancelEventHandler(this.mnuPreAssessment_Opening);
             // frmTVR2008List.8.cs line 898
@@ -46,8 +40,6 @@ namespace OPUS.UI.Dental
             this.mnuPreAssesmentMarkAsNotFinished.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
             // frmTVR2008List.8.cs line 919
             this.mnuPreAssementEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
-            // frmTVR2008List.8.cs line 926
-            this.mnuCheckPreAssessmentResponse.Click += new System.EventHandler(this.mnuGetClaimID_Click);
         }
     }
 }

@@ -188,6 +188,7 @@ namespace OPUS.UI.Dental
             this.toolTip.SetToolTip(this.btnGetMessage, "Uppdatera status på ersättningsbegäran och kontrollera om du mottagit någon betalningsfil från Försäkringskassan");
             this.btnGetMessage.UseCompatibleTextRendering = true;
             this.btnGetMessage.UseVisualStyleBackColor = false;
+            this.btnGetMessage.Click += new System.EventHandler(this.btnGetMessage_Click);
             // 
             // gridPayments
             // 
@@ -460,6 +461,7 @@ namespace OPUS.UI.Dental
             this.mnuGetClaimID.Size = new System.Drawing.Size(359, 22);
             this.mnuGetClaimID.Text = "Sök efter svar från FK";
             this.mnuGetClaimID.Visible = false;
+            this.mnuGetClaimID.Click += new System.EventHandler(this.mnuGetClaimID_Click);
             // 
             // mnuReset
             // 
@@ -808,6 +810,7 @@ namespace OPUS.UI.Dental
             this.btnSubmitStatisticalVisits.Text = "Skicka LT-statistik";
             this.btnSubmitStatisticalVisits.UseVisualStyleBackColor = false;
             this.btnSubmitStatisticalVisits.Visible = false;
+            this.btnSubmitStatisticalVisits.Click += new System.EventHandler(this.btnSubmitStatisticalVisits_Click);
             // 
             // btnCreateStatisticalVisits
             // 
@@ -903,6 +906,7 @@ namespace OPUS.UI.Dental
             this.mnuCheckPreAssessmentResponse.Name = "mnuCheckPreAssessmentResponse";
             this.mnuCheckPreAssessmentResponse.Size = new System.Drawing.Size(208, 22);
             this.mnuCheckPreAssessmentResponse.Text = "Sök efter svar från FK";
+            this.mnuCheckPreAssessmentResponse.Click += new System.EventHandler(this.mnuGetClaimID_Click);
             // 
             // mnuDeletePreAssessment
             // 

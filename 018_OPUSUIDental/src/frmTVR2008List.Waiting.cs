@@ -138,65 +138,6 @@ namespace OPUS.UI.Dental
             catch (Exception ex) { HandleError(ex); }
         }
 
-        // from FrmTVR2008List.6.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ProcessClaimResponses_V2' (waits in DentalClaimUI.Tanden.Waits.cs)
-        private void mnuGetClaimID_Click(object sender, EventArgs e)
-        {
-            if (gridTVRRows.CurrentCell == null) return;
-            try
-            {
-                OpusGlobal g = OpusGlobal.Instance();
-                DataRowView drv = (DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem;
-                Guid requestID = new Guid(drv["RequestID"].ToString());
-                int activeActorID = ((Actor)g.ActiveBusiness).ActorID;
-                string orgNo = ((MainActor)g.ActiveBusiness).OrgNo;
-                string clinicNo = (g.ActiveBusiness).ClinicNo;
-                if (g.App.FKServiceVersion == FKServiceVersion.Gruppl5)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V2(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl7)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V3(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl10)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V4(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl13)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V5(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl16)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V6(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl19)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V7(activeActorID, clinicNo, requestID);
-                }
-                else if (g.App.FKServiceVersion == FKServiceVersion.Gruppl22)
-                {
-                    _uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicNo, ((Actor)g.ActiveBusiness).ActorID, requestID, true);
-                    _uiTVR2008Dental.ProcessClaimResponses_V8(activeActorID, clinicNo, requestID);
-                }
-                fillFormData();
-
-                FillPaymentList();
-                checkActiveBusiness();
-
-            }
-            catch (Exception ex)
-            {
-                UserMessage.ShowError(ex.Message);
-            }
-        }
-
         // from frmTVR2008List.3.cs: CS1061 'DentalWebService' does not contain a definition for 'GetSeFKPatientByActors'
         private void SubmitAndSaveClaim(ref DataSet dsTemp, ref DataSet dsWithErrors)
         {
@@ -223,78 +164,6 @@ namespace OPUS.UI.Dental
 			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV3)
 				dsWithErrors = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequests_V8(((MainActor)global.ActiveBusiness).OrgNo, ref dsTemp, "SEFKPatientActor", "ActorID", "CountryCode", "DisplayedPersonalNo", "EUCertificateNo","PassportNo");
 		}
-
-        // from frmTVR2008List.3.cs: CS1061 'UISeTVR2008' does not contain a definition for 'ProcessClaimResponses_V2' (waits in DentalClaimUI.Tanden.Waits.cs)
-        /// <summary>
-        /// The order matters: messages are fetched from the agency first, then the stored responses
-        /// are processed, and only then are the claim, payment and statistical-visit grids reloaded
-        /// so they show the processed results.
-        /// </summary>
-        private void updateFromFK()
-        {
-            PerformanceLogger.Instance.LogPerformance("Update from SIO", "Start", "updateFromFK");
-
-            OpusGlobal global = OpusGlobal.Instance();
-            int ActorID = ((Actor)global.ActiveBusiness).ActorID;
-            string orgNo = ((MainActor)global.ActiveBusiness).OrgNo;
-            string clinicNo = ((BusinessBase)global.ActiveBusiness).ClinicNo;
-
-            if (global.App.FKServiceVersion == FKServiceVersion.Jan2016)
-            {                    
-                _uiTVR2008Dental.TandenGetMessage_V2(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
-                _uiTVR2008Dental.ProcessClaimResponses_V2(ActorID, clinicNo);
-            }
-            else if (global.App.FKServiceVersion == FKServiceVersion.Mar2016)
-            {
-                _uiTVR2008Dental.TandenGetMessage_V3(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
-                _uiTVR2008Dental.ProcessClaimResponses_V3(ActorID, clinicNo);
-            }
-            else if (global.App.FKServiceVersion == FKServiceVersion.Jan2018)
-            {
-                _uiTVR2008Dental.TandenGetMessage_V4(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
-                _uiTVR2008Dental.ProcessClaimResponses_V4(ActorID, clinicNo);
-            }
-            else if (global.App.FKServiceVersion == FKServiceVersion.Jan2021)
-            {
-                PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
-                _uiTVR2008Dental.TandenGetMessage_V5(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
-                PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
-                _uiTVR2008Dental.ProcessClaimResponses_V5(ActorID, clinicNo); 
-            }
-			else if (global.App.FKServiceVersion == FKServiceVersion.Apr2024)
-			{
-				PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
-				_uiTVR2008Dental.TandenGetMessage_V6(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
-				PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
-				_uiTVR2008Dental.ProcessClaimResponses_V6(ActorID, clinicNo);
-			}
-			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV2)
-			{
-				PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
-				_uiTVR2008Dental.TandenGetMessage_V7(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
-				PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
-				_uiTVR2008Dental.ProcessClaimResponses_V7(ActorID, clinicNo);
-			}
-			else if (global.App.FKServiceVersion == FKServiceVersion.ProgramDentalTrainingV3)
-			{
-				PerformanceLogger.Instance.LogPerformance("Get from SIO", "Start", "updateFromFK");
-				_uiTVR2008Dental.TandenGetMessage_V8(orgNo, clinicNo, ((Actor)global.ActiveBusiness).ActorID);
-				PerformanceLogger.Instance.LogPerformance("Process results", "Start", "updateFromFK");
-				_uiTVR2008Dental.ProcessClaimResponses_V8(ActorID, clinicNo);
-			}
-
-			PerformanceLogger.Instance.LogPerformance("Display results", "Start", "updateFromFK");
-			fillFormData();
-            FillPaymentList();
-
-            //Statistical Visit
-            fillFormDataStatisticalVisit(clinicNo);
-
-            // Column visibility is reapplied after the reload so it matches the selected radio
-            // button.
-            checkActiveBusiness();
-            ToggleGidColumns();
-        }
 
         // from frmTVR2008List.3.cs: CS0117 'OpusWindowType' does not contain a definition for 'PaymentSpecification'
         private void btnHandlePayment_Click(object sender, EventArgs e)
@@ -439,31 +308,6 @@ namespace OPUS.UI.Dental
 
             if (dsToComplete.Tables["SeClaimMessage"].Rows.Count > 0)
                 ShowMessageToCompleteClaim(dsToComplete);
-        }
-
-        // from frmTVR2008List.3.cs: CS0103 The name 'updateFromFK' does not exist in the current context (waits here)
-		/// <summary>
-		/// Request for information about claim status.
-		/// Information is updated in the database.
-		/// The grid is populated.
-		/// </summary>
-		/// <param name="sender"></param>
-		/// <param name="e"></param>
-		private void btnGetMessage_Click(object sender, EventArgs e)
-        {
-            Cursor = Cursors.WaitCursor;
-            try
-            {
-                updateFromFK();
-
-                Cursor = Cursors.Default;
-            }
-            catch (Exception ex)
-            {
-                Cursor = Cursors.Default;
-                HandleError(ex);
-            }
-
         }
 
         // from frmTVR2008List.5.cs: CS0103 The name 'FileStatus' does not exist in the current context
@@ -875,21 +719,6 @@ namespace OPUS.UI.Dental
 
         }
 
-        // from frmTVR2008List.7.cs: CS1061 'UISeTVR2008' does not contain a definition for 'SubmitStatisticalVisits'
-        private void submitStatisticalVisits()
-        {
-            //startup
-            DataView dvStatisticalVisits = (DataView)gridStatisticalVisits.DataSource;
-            dvStatisticalVisits.RowFilter = "Submitted = False";
-            PerformanceLogger.Instance.LogPerformance("Send to SIO", "Start", "submitStatisticalVisits");
-            _uiTVR2008Dental.SubmitStatisticalVisits(dvStatisticalVisits);
-
-            //display results
-            PerformanceLogger.Instance.LogPerformance("Display results", "Start", "submitStatisticalVisits");
-            fillFormDataStatisticalVisit(_clinicNo);
-
-        }
-
         // from frmTVR2008List.7.cs: CS0117 'OpusDefines.ClaimMessage' does not contain a definition for 'AfterCheckResponse' (no value in the first commit)
         private void mnuPreAssessment_Opening(object sender, CancelEventArgs e)
         {
@@ -914,21 +743,6 @@ namespace OPUS.UI.Dental
                 UserMessage.ShowError(this, "An error occured when opening the configuring the Pre-assessment context menu." +
                     "The reported erorr is:  \r\n" + eee.Message);
  
-            }
-        }
-
-        // from frmTVR2008List.7.cs: CS0103 The name 'submitStatisticalVisits' does not exist in the current context (waits here)
-        private void btnSubmitStatisticalVisits_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                PerformanceLogger.Instance.FeatureStarted("Submit county statistics", "btnSubmitStatisticalVisits_Click");
-                submitStatisticalVisits();
-                PerformanceLogger.Instance.FeatureEnded("btnSubmitStatisticalVisits_Click");
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);                
             }
         }
 
@@ -1320,82 +1134,5 @@ namespace OPUS.UI.Dental
             FillPaymentList();
             fillFormData();
         }
-
-        // from frmTVR2008List.cs: CS0103 The name 'updateFromFK' does not exist in the current context (waits here)
-    /// <summary>
-    /// Constructor to use when start list from main menu
-    /// </summary>
-    public frmTVR2008List()
-    {
-      InitializeComponent();
-      _uiTVR2008Dental = new UISeTVR2008();
-      // Only the parameterless constructor sets this; the clinic constructor leaves it false.
-      useAttachFiles = true;
-
-      initClaimGrid();
-      initPaymentGrid();
-      initStatisticalVisitGrid();
-
-      // Yes refreshes statuses and payment specifications from Försäkringskassan through
-      // updateFromFK. No fills the claim, payment and statistical visit lists from local data
-      // only.
-      if (DialogResult.Yes == UserMessage.ShowQuestion(
-        "Vill du uppdatera status på ersättningsbegäran och kontrollera om du mottagit någon betalningsspecifikation från Försäkringskassan?"))
-      {
-        // Both branches set the wait cursor and start the same performance feature, which is ended
-        // at the bottom of the constructor.
-        Cursor = Cursors.WaitCursor;
-        PerformanceLogger.Instance.FeatureStarted("SIO send/receive", ".ctor");
-        updateFromFK();
-      }
-      else
-      {
-        Cursor = Cursors.WaitCursor;
-        PerformanceLogger.Instance.FeatureStarted("SIO send/receive", ".ctor");
-        PerformanceLogger.Instance.LogPerformance("Display results", "Start", ".ctor");
-        fillFormData();
-        FillPaymentList();
-        fillFormDataStatisticalVisit(_clinicNo);
-      }
-
-      PerformanceLogger.Instance.LogPerformance("Displayed message check unsubmitted claims", "", ".ctor");
-      CheckUnsubmittedClaims();
-      _invoiceWarningMessage = true;
-      // Midnight 14 days before today; if today is the 20th, this is the 6th at 00:00. It gives
-      // the same value as DateTime.Today.AddDays(-14).
-      _lastDayRule = new DateTime(DateTime.Today.AddDays(-14).Year, DateTime.Today.AddDays(-14).Month,
-        DateTime.Today.AddDays(-14).Day, 0, 0, 0);
-
-      // mnuGetClaimID is made visible only when SeFKInterface2b is on. Otherwise it keeps its
-      // designer visibility.
-      if (OpusGlobal.Instance().App.SeFKInterface2b)
-      {
-        mnuGetClaimID.Visible = true;
-      }
-
-
-      Cursor = Cursors.Default;
-      // These handlers are attached to the global singleton, so they stay attached for as long as
-      // it holds this form.
-      OpusGlobal.Instance().ActiveBusinessChanged += TVR2008List_ActiveBusinessChanged;
-      OpusGlobal.Instance().DelCloseFKFileAttachment += frmTVR2008List_CloseFKFileAttachment;
-      // A certificate error is shown but does not stop construction. The cursor is reset first so
-      // it does not stay as a wait cursor behind the error.
-      try
-      {
-        CertificateInfo();
-      }
-      catch (Exception ex)
-      {
-        Cursor = Cursors.Default;
-        HandleError(ex);
-      }
-      // The order matters. SetPermissions assigns the entity first, then checkActiveBusiness sets
-      // permission and state through SetEnabled.
-      SetPermissions();
-      checkActiveBusiness();
-      Translate();
-      PerformanceLogger.Instance.FeatureEnded(".ctor");
-    }
     }
 }

@@ -321,5 +321,81 @@ namespace OPUS.UI.Dental
     }
 
     #endregion
+
+    /// <summary>
+    /// Constructor to use when start list from main menu
+    /// </summary>
+    public frmTVR2008List()
+    {
+      InitializeComponent();
+      _uiTVR2008Dental = new UISeTVR2008();
+      // Only the parameterless constructor sets this; the clinic constructor leaves it false.
+      useAttachFiles = true;
+
+      initClaimGrid();
+      initPaymentGrid();
+      initStatisticalVisitGrid();
+
+      // Yes refreshes statuses and payment specifications from Försäkringskassan through
+      // updateFromFK. No fills the claim, payment and statistical visit lists from local data
+      // only.
+      if (DialogResult.Yes == UserMessage.ShowQuestion(
+        "Vill du uppdatera status på ersättningsbegäran och kontrollera om du mottagit någon betalningsspecifikation från Försäkringskassan?"))
+      {
+        // Both branches set the wait cursor and start the same performance feature, which is ended
+        // at the bottom of the constructor.
+        Cursor = Cursors.WaitCursor;
+        PerformanceLogger.Instance.FeatureStarted("SIO send/receive", ".ctor");
+        updateFromFK();
+      }
+      else
+      {
+        Cursor = Cursors.WaitCursor;
+        PerformanceLogger.Instance.FeatureStarted("SIO send/receive", ".ctor");
+        PerformanceLogger.Instance.LogPerformance("Display results", "Start", ".ctor");
+        fillFormData();
+        FillPaymentList();
+        fillFormDataStatisticalVisit(_clinicNo);
+      }
+
+      PerformanceLogger.Instance.LogPerformance("Displayed message check unsubmitted claims", "", ".ctor");
+      CheckUnsubmittedClaims();
+      _invoiceWarningMessage = true;
+      // Midnight 14 days before today; if today is the 20th, this is the 6th at 00:00. It gives
+      // the same value as DateTime.Today.AddDays(-14).
+      _lastDayRule = new DateTime(DateTime.Today.AddDays(-14).Year, DateTime.Today.AddDays(-14).Month,
+        DateTime.Today.AddDays(-14).Day, 0, 0, 0);
+
+      // mnuGetClaimID is made visible only when SeFKInterface2b is on. Otherwise it keeps its
+      // designer visibility.
+      if (OpusGlobal.Instance().App.SeFKInterface2b)
+      {
+        mnuGetClaimID.Visible = true;
+      }
+
+
+      Cursor = Cursors.Default;
+      // These handlers are attached to the global singleton, so they stay attached for as long as
+      // it holds this form.
+      OpusGlobal.Instance().ActiveBusinessChanged += TVR2008List_ActiveBusinessChanged;
+      OpusGlobal.Instance().DelCloseFKFileAttachment += frmTVR2008List_CloseFKFileAttachment;
+      // A certificate error is shown but does not stop construction. The cursor is reset first so
+      // it does not stay as a wait cursor behind the error.
+      try
+      {
+        CertificateInfo();
+      }
+      catch (Exception ex)
+      {
+        Cursor = Cursors.Default;
+        HandleError(ex);
+      }
+      // The order matters. SetPermissions assigns the entity first, then checkActiveBusiness sets
+      // permission and state through SetEnabled.
+      SetPermissions();
+      checkActiveBusiness();
+      Translate();
+      PerformanceLogger.Instance.FeatureEnded(".ctor");
+    }
   }
 }

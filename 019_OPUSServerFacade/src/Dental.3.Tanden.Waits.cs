@@ -7,19 +7,6 @@ namespace OPUS.Server.Facade
 {
     public partial class Dental : Base
     {
-        public DataSet TandenGetSubmitClaimResponse_V4(int businessID)
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = this.LoginInfo;
-            return tandenFacade.GetSubmitClaimResponse_V4(businessID);
-        }
-
-        public Guid TandenTestRoundTrip_V4(string strUserSSN, int businessID, string organizationNumber, string clinicID, string dentistID) 
-        {
-            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
-            tandenFacade.LoginInfo = LoginInfo;
-            return tandenFacade.TandenTestRoundTrip_V4(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
-        }
 
         /// <summary>
         /// currentRow is forwarded as given. Which row it selects in dsToValidate is up to the data

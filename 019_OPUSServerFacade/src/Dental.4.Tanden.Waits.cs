@@ -74,80 +74,12 @@ namespace OPUS.Server.Facade
                 tFacade.TandenStatisticalVisitRequest_V4(strUserSSN, businessID, organizationNo, clinicID, country, displayedPersonalNo, euCertificate, passportNo, row, dataset);
             }
 
-            public DataSet GetDentalExaminationById_V4(int ExaminationID)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.GetDentalExaminationById_V4(ExaminationID);
-            }
-
             public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
             {
                 TandenFacade tFacade = new TandenFacade();
                 tFacade.LoginInfo = this.LoginInfo;
 
                 return tFacade.ProcessDentalCareContractResponses_V4(businessID, clinicID);
-            }
-
-            /// <summary>
-            /// onlyNonSubmitted is passed through to decide which earlier claims are counted. The
-            /// returned count comes straight from the facade.
-            /// </summary>
-            public int CountPreviousClaims_V4(int ClinicID, string PatientID, DateTime date, bool onlyNonSubmitted)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.CountPreviousClaims_V4(ClinicID, PatientID, date, onlyNonSubmitted);
-            }
-
-            public DataSet GetNewClaimMessageByRecordID_V4(List<int> recordID)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.GetNewClaimMessageByRecordID_V4(recordID);
-            }
-
-            public DataSet GetClaimMessageByRecordID_V4(List<int> recordID)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.GetClaimMessageByRecordID_V4(recordID);
-            }
-
-            public DataSet GetClaimMessageByID_V4(int id)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.GetClaimMessageByID_V4(id);
-            }
-
-            public DataSet GetSubscriptionInfoByClinicID_V4(string clinicID, int fkActorID, bool includeTreated)
-                {
-                    TandenFacade tFacade = new TandenFacade();
-                    tFacade.LoginInfo = this.LoginInfo;
-
-                    return tFacade.GetSubscriptionInfoByClinicID_V4(clinicID, fkActorID, includeTreated);
-                }
-
-            public DataSet GetClaimMessageInfoByClinicID_V4(string clinicID, int fkActorID, bool includeTreated)
-                {
-                    TandenFacade tFacade = new TandenFacade();
-                    tFacade.LoginInfo = this.LoginInfo;
-
-                    return tFacade.GetClaimMessageInfoByClinicID_V4(clinicID, fkActorID, includeTreated);
-                }
-
-            public DataSet GetClaimMessageByClinicID_V4(string clinicID)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.GetClaimMessageByClinicID_V4(clinicID);
             }
     }
 }

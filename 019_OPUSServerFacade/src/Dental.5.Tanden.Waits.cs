@@ -29,13 +29,6 @@ namespace OPUS.Server.Facade
                 claimAmount, claimMode, atbAmount, preassessment);
         }
 
-        public Guid TandenTestConnectivity_V5(string strUserSSN, int businessID, string organizationNo)
-        {
-            TandenFacade facade = new TandenFacade();
-            facade.LoginInfo = LoginInfo;
-            return facade.TandenTestConnectivity_V5(strUserSSN, businessID, organizationNo);
-        }
-
 		/// <summary>
 		/// The Obsolete attribute comes before the XML doc comment here. The compiler still
 		/// attaches the attribute to the method, but the summary below may not be picked up as its

@@ -582,5 +582,12 @@ namespace OPUS.Server.Facade
             return facade.TandenGetMessage_V5(strUserSSN, businessID, organizationNumber, clinicID, requestID, saveToDB);
 
         }
+
+        public Guid TandenTestConnectivity_V5(string strUserSSN, int businessID, string organizationNo)
+        {
+            TandenFacade facade = new TandenFacade();
+            facade.LoginInfo = LoginInfo;
+            return facade.TandenTestConnectivity_V5(strUserSSN, businessID, organizationNo);
+        }
     }
 }

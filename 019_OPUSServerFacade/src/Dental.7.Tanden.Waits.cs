@@ -90,18 +90,5 @@ namespace OPUS.Server.Facade
 				country, displayedPersonalNo, euCertificate, passportNo, employeeLicenseID, businessLicenseID,
 				customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, claimMode, atbAmount, preassessment);
 		}
-
-		/// <summary>
-		/// Gets Försäkringskassan dental getSubmitClaimResponse - Ansökan om tandvårdsersättning har mottagits
-		/// </summary>
-        /// <param name="businessID">ID of the business (clinic).</param>
-        /// <returns>A Dataset containing all matching messages.</returns>
-		public DataSet TandenGetSubmitClaimResponse_V7(int businessID)
-		{
-            TandenFacade df = new TandenFacade();
-            // Same pattern as the other methods; the this qualifier is simply left out.
-            df.LoginInfo = LoginInfo;
-            return df.GetSubmitClaimResponse_V7(businessID);
-        }
     }
 }

@@ -534,5 +534,18 @@ namespace OPUS.Server.Facade
 				claimAmount, atbAmount, preassessment, stbAmount, steAmount);
 		}
 
+
+		/// <summary>
+		/// Gets Försäkringskassan dental getSubmitClaimResponse - Ansökan om tandvårdsersättning har mottagits
+		/// </summary>
+        /// <param name="businessID">ID of the business (clinic).</param>
+        /// <returns>A Dataset containing all matching messages.</returns>
+		public DataSet TandenGetSubmitClaimResponse_V7(int businessID)
+		{
+            TandenFacade df = new TandenFacade();
+            // Same pattern as the other methods; the this qualifier is simply left out.
+            df.LoginInfo = LoginInfo;
+            return df.GetSubmitClaimResponse_V7(businessID);
+        }
     }
 }

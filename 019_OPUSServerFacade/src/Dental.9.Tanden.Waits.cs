@@ -16,13 +16,6 @@ namespace OPUS.Server.Facade
 {
 	public partial class Dental: OPUS.Server.Facade.Base
     {
-		public System.Data.DataSet ProcessDentalCareContractResponses_V8(int businessID, string clinicID)
-		{
-			TandenFacade fkFacade = new TandenFacade();
-			fkFacade.LoginInfo = this.LoginInfo;
-
-			return fkFacade.ProcessDentalCareContractResponses_V8(businessID, clinicID);
-		}
 
 		public void TandenStatisticalVisitRequest_V8(string strUserSSN, int businessID, string organizationNo, string clinicID, string country, string displayedPersonalNo, string euCertificate, string passportNo, System.Data.DataRowView row, System.Data.DataSet dataset)
 		{

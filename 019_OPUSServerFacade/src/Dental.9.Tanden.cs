@@ -580,5 +580,13 @@ namespace OPUS.Server.Facade
 
 			return fkFacade.ProcessClaimResponses_V8(businessID, clinicID, requestID);
 		}
+
+		public System.Data.DataSet ProcessDentalCareContractResponses_V8(int businessID, string clinicID)
+		{
+			TandenFacade fkFacade = new TandenFacade();
+			fkFacade.LoginInfo = this.LoginInfo;
+
+			return fkFacade.ProcessDentalCareContractResponses_V8(businessID, clinicID);
+		}
     }
 }

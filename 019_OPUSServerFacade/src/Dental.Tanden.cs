@@ -472,5 +472,37 @@ namespace OPUS.Server.Facade
 
 
 
+
+    public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
+    {
+      TandenFacade tf = new TandenFacade();
+      tf.LoginInfo = this.LoginInfo;
+      return tf.ProcessDentalCareContractResponses_V2(businessID, clinicID);
+    }
+
+    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, Guid requestID)
+    {
+      TandenFacade tf = new TandenFacade();
+      tf.LoginInfo = this.LoginInfo;
+      return tf.ProcessClaimResponses_V2(businessID, clinicID, requestID);
+    }
+
+    /// <summary>
+    /// The ProcessClaimResponses_V2 overloads differ only by requestID, which narrows processing to
+    /// a single request.
+    /// </summary>
+    public DataSet ProcessClaimResponses_V2(int businessID, string clinicID)
+    {
+      TandenFacade tf = new TandenFacade();
+      tf.LoginInfo = this.LoginInfo;
+      return tf.ProcessClaimResponses_V2(businessID, clinicID);
+    }
+
+    public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
+    {
+      TandenFacade tf = new TandenFacade();
+      tf.LoginInfo = this.LoginInfo;
+      return tf.GetSubmitClaimResponse_V2(businessID);
+    }
     }
 }

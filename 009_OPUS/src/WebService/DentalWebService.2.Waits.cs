@@ -19,13 +19,5 @@ namespace OPUS.WebService
 {
 	public partial class DentalWebService : BaseServer
     {
-        [WebMethod]
-        public DataSet ProcessDentalCareContractResponses_V8(int businessID, string clinicID)
-        {
-            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
-            dental.LoginInfo = this.LoginInfo;
-
-            return dental.ProcessDentalCareContractResponses_V8(businessID, clinicID);
-        }
     }
 }

@@ -800,5 +800,14 @@ namespace OPUS.WebService
 
             return dental.ProcessClaimResponses_V8(businessID, clinicID, requestID);
         }
+
+        [WebMethod]
+        public DataSet ProcessDentalCareContractResponses_V8(int businessID, string clinicID)
+        {
+            OPUS.Server.Facade.Dental dental = new OPUS.Server.Facade.Dental();
+            dental.LoginInfo = this.LoginInfo;
+
+            return dental.ProcessDentalCareContractResponses_V8(businessID, clinicID);
+        }
     }
 }

@@ -641,5 +641,33 @@ namespace OPUS.WebService
             var svFacade = new Server.Facade.Dental {LoginInfo = LoginInfo};
             return svFacade.GetTandenCertificate_V8(businessID);
         }
+
+        public DataSet TandenGetSubmitClaimResponse_V2(int businessID)
+        {
+            var svFacade = new Server.Facade.Dental { LoginInfo = LoginInfo };
+            return svFacade.TandenGetSubmitClaimResponse_V2(businessID);
+        }
+
+        public DataSet ProcessClaimResponses_V2(int businessID, string clinicID)
+        {
+            var svFacade = new Server.Facade.Dental { LoginInfo = LoginInfo };
+            return svFacade.ProcessClaimResponses_V2(businessID, clinicID);
+        }
+
+        /// <summary>
+        /// This is the same processing as the overload above, limited to the response to a single
+        /// request ID, such as one returned by a submit call.
+        /// </summary>
+        public DataSet ProcessClaimResponses_V2(int businessID, string clinicID, Guid requestID)
+        {
+            var svFacade = new Server.Facade.Dental { LoginInfo = LoginInfo };
+            return svFacade.ProcessClaimResponses_V2(businessID, clinicID, requestID);
+        }
+
+        public DataSet ProcessDentalCareContractResponses_V2(int businessID, string clinicID)
+        {
+            var svFacade = new Server.Facade.Dental { LoginInfo = LoginInfo };
+            return svFacade.ProcessDentalCareContractResponses_V2(businessID, clinicID);
+        }
     }
 }

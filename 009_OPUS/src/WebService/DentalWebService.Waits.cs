@@ -26,13 +26,5 @@ namespace OPUS.WebService
             return dental.TandenValidateAndSaveClaimRequest_V7(personIdentityNumber, businessID, organizationNumber, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, claimMode, atbAmount, preassessment);
         }
 
-        public DataSet TandenGetSubmitClaimResponse_V7(int businessID)
-        {
-            Dental dental = new Dental();
-            dental.LoginInfo = LoginInfo;
-
-            return dental.TandenGetSubmitClaimResponse_V7(businessID);
-        }
-
     }
 }

@@ -507,5 +507,98 @@ namespace OPUS.WebService
 
             return service.ProcessClaimResponses_V4(businessID, clinicID, requestID);
         }
+
+        [System.Web.Services.WebMethod]
+        public Guid TandenTestRoundTrip_V4(int businessID, string organizationNo, string clinicID, string dentistID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return service.TandenTestRoundTrip_V4(personalIdentityNumber, businessID, organizationNo, clinicID, dentistID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet TandenGetSubmitClaimResponse_V4(int businessID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.TandenGetSubmitClaimResponse_V4(businessID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetClaimMessageByClinicID_V4(string clinicID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetClaimMessageByClinicID_V4(clinicID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetClaimMessageInfoByClinicID_V4(string clinicID, int fkActorID, bool includeTreated)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetClaimMessageInfoByClinicID_V4(clinicID, fkActorID, includeTreated);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetSubscriptionInfoByClinicID_V4(string clinicID, int fkActorID, bool includeTreated)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetSubscriptionInfoByClinicID_V4(clinicID, fkActorID, includeTreated);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetClaimMessageByID_V4(int id)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetClaimMessageByID_V4(id);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetClaimMessageByRecordID_V4(List<int> recordID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetClaimMessageByRecordID_V4(recordID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public DataSet GetNewClaimMessageByRecordID_V4(List<int> recordID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetNewClaimMessageByRecordID_V4(recordID);
+        }
+
+        [System.Web.Services.WebMethod]
+        public int CountPreviousClaims_V4(int ClinicID, string PatientID, DateTime date, bool onlyNonSubmitted)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.CountPreviousClaims_V4(ClinicID, PatientID, date, onlyNonSubmitted);
+        }
+
+        /// To fill table DentalExamination
+        [System.Web.Services.WebMethod]
+        public DataSet GetDentalExaminationById_V4(int ExaminationID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.GetDentalExaminationById_V4(ExaminationID);
+        }
     }
 }

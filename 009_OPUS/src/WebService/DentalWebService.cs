@@ -715,5 +715,13 @@ namespace OPUS.WebService
 
             return dental.ProcessClaimResponses_V7(businessID, clinicID, requestID);
         }
+
+        public DataSet TandenGetSubmitClaimResponse_V7(int businessID)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+
+            return dental.TandenGetSubmitClaimResponse_V7(businessID);
+        }
     }
 }

@@ -85,18 +85,6 @@ namespace OPUS.WebService
                                                           employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, claimMode, atbAmount, preassessment);
         }
 
-        /// <summary>
-        /// The connectivity test is sent under the active user's identity number.
-        /// </summary>
-        [WebMethodAttribute()]
-        public Guid TandenTestConnectivity_V5(int businessID, string organizationNo)
-        {
-            Server.Facade.Dental d = new Server.Facade.Dental();
-            d.LoginInfo = this.LoginInfo;
-            String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-            return d.TandenTestConnectivity_V5(employeeLicenseIDString, businessID, organizationNo);
-        }
-
         [WebMethodAttribute()]
         public virtual void TandenCheckPatients_V5(List<int> actors, bool alwaysCheck)
         {

@@ -635,5 +635,17 @@ namespace OPUS.WebService
             String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
             return d.TandenGetMessage_V5(employeeLicenseIDString, businessID, organizationNo, clinicID, requestID, saveToDB);
         }
+
+        /// <summary>
+        /// The connectivity test is sent under the active user's identity number.
+        /// </summary>
+        [WebMethodAttribute()]
+        public Guid TandenTestConnectivity_V5(int businessID, string organizationNo)
+        {
+            Server.Facade.Dental d = new Server.Facade.Dental();
+            d.LoginInfo = this.LoginInfo;
+            String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return d.TandenTestConnectivity_V5(employeeLicenseIDString, businessID, organizationNo);
+        }
     }
 }

@@ -14,6 +14,7 @@ using System.Web.Services.Protocols;
 using System.Xml.Serialization;
 using OPUS.General;
 using TandenV2 = OPUS.DataAccess.Dental.TandenV2;
+using OPUS.DataAccess.Dental.TandenV1;
 using System.Collections.Generic;
 using OPUS.BusinessLogic.Helpers;
 using OPUS.Main;

@@ -477,11 +477,11 @@ namespace OPUS.DataAccess.Dental.TandenV2 {
             }
         }
         
-        private decimal claimamountField;
+        private string claimamountField;
         
         /// <remarks/>
         [System.Xml.Serialization.XmlElementAttribute("claim-amount")]
-        public decimal claimamount {
+        public string claimamount {
             get {
                 return this.claimamountField;
             }
