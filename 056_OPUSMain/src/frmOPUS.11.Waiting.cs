@@ -244,19 +244,6 @@ namespace OPUS.Main
             }        
         }
 
-        // waits for: OpenTVR2008List, which waits itself
-        private void OpusGlobal_OpenSeTVR2008List(object sender, OpenTVR008ListEventArgs e)
-        {
-            try
-            {
-                this.OpenTVR2008List(e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }        
-        }
-
         // waits for: OpenSeTVR2008ToothPosition, which waits itself
         private System.Data.DataTable OpusGlobal_OpenSeTVR2008ToothPosition(object sender, OpusSeTVR2008ToothPositionEventArgs e)
         {

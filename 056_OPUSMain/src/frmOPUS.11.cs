@@ -886,5 +886,17 @@ namespace OPUS.Main
                 return false;
             }
         }
+
+        private void OpusGlobal_OpenSeTVR2008List(object sender, OpenTVR008ListEventArgs e)
+        {
+            try
+            {
+                this.OpenTVR2008List(e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }        
+        }
     }
 }

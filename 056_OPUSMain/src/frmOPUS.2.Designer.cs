@@ -834,6 +834,7 @@ namespace OPUS.Main
             this.mnuFKTVR2008List.Size = new System.Drawing.Size(248, 22);
             this.mnuFKTVR2008List.Text = "FK Skicka/Ta emot";
             this.mnuFKTVR2008List.Visible = false;
+            this.mnuFKTVR2008List.Click += new System.EventHandler(this.mnuFKTVR2008List_Click);
             // mnuDanmark
             this.mnuDanmark.Name = "mnuDanmark";
             this.mnuDanmark.Size = new System.Drawing.Size(248, 22);

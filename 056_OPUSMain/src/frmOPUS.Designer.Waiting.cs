@@ -43,8 +43,6 @@ namespace OPUS.Main
             this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
             // line 847
             this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
-            // line 853
-            this.mnuFKTVR2008List.Click += new System.EventHandler(this.mnuFKTVR2008List_Click);
             // line 885
             this.menuPrint.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 907

@@ -249,51 +249,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'UISeTVR2008' does not contain a definition for 'GetTVRListForm' and no accessible extension method 'GetTVRListForm' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Handles the Click-event for the UI: Claims - ListView.
-        /// </summary>
-        private void OpenTVR2008List(OpenTVR008ListEventArgs e)
-        {
-            try
-            {
-                this.Refresh();
-
-                // Only one claims list is kept. An open list is reloaded, not rebuilt, so the
-                // statistical-visit mode and clinic ID of this call are ignored when a list
-                // already exists.
-                frmTVR2008List frmTVR2008List = (frmTVR2008List)this.GetOpenedForm(typeof(frmTVR2008List));
-                if (frmTVR2008List == null)
-                {
-                    UISeTVR2008 ui = new UISeTVR2008();
-                    // In statistical-visit mode the list is limited to e.ClinicID. Otherwise an
-                    // empty clinic ID is passed.
-                    if (e.IsStatisticalVisitMode)
-                    {
-                        frmTVR2008List = (frmTVR2008List)ui.GetTVRListForm(true, e.ClinicID,e.IsStartedFromElderix);
-                    }
-                    else
-                    {
-                        frmTVR2008List = (frmTVR2008List)ui.GetTVRListForm(false,"",e.IsStartedFromElderix);
-                    }
-                    // Maximizing applies only to a newly built list. An existing list keeps its
-                    // current window state.
-                    frmTVR2008List.WindowState = FormWindowState.Maximized;
-
-                }
-                else
-                {
-                    frmTVR2008List.reload();
-                }
-                // open the listform
-                this.OpenForm(frmTVR2008List, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'frmSubscription2008List' is a variable but is used like a type
         /// <summary>
         /// Handles the Click-event for the UI: Subscriptions - List.

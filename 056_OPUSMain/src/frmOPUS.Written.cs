@@ -69,6 +69,7 @@ namespace OPUS.Main
             _objGlobal.DelOpenScheduler = OpusGlobal_OpenScheduler;
             _objGlobal.PatientRecallRefreshed += OpusGlobal_PatientRecallRefreshed;
             _objGlobal.DelOpenTVR2008 = OpusGlobal_OpenTVR2008;
+            _objGlobal.DelOpenSeTVR2008List = OpusGlobal_OpenSeTVR2008List;
             _objGlobal.DelOpenHealth = OpusGlobal_OpenHealth;
             _objGlobal.ActiveOfficeChanged += OpusGlobal_ActiveOfficeChanged;
             _objGlobal.ActiveOfficeRefreshed += OpusGlobal_ActiveOfficeRefreshed;

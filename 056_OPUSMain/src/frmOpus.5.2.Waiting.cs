@@ -330,12 +330,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: OpenTVR2008List, which waits itself
-        private void mnuFKTVR2008List_Click(object sender, EventArgs e)
-        {
-            OpenTVR2008List(new OpenTVR008ListEventArgs(false, "", false));
-        }
-
         // waits for: OpenDentalCareContract2008List, which waits itself
         private void mnuDentalCareContract2008list_Click(object sender, EventArgs e)
         {

@@ -941,5 +941,10 @@ namespace OPUS.Main
         {
             RestoreDatabase();
         }
+
+        private void mnuFKTVR2008List_Click(object sender, EventArgs e)
+        {
+            OpenTVR2008List(new OpenTVR008ListEventArgs(false, "", false));
+        }
     }
 }

@@ -21,6 +21,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuArchiveList", "OpenArchiveList")]               // Reports > Archive listing
         [InlineData("mnuAutomaticRecall", "OpenArchiveList")]           // Tools > Automatic recall
         [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
+        [InlineData("mnuFKTVR2008List", "OpenTVR2008List")]             // Accounting > FK send/receive: 018's claim list
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))
