@@ -2,8 +2,12 @@ using System;
 using System.Data;
 using System.IO;
 using System.Reflection;
+using System.Runtime.Serialization.Formatters.Binary;
 using System.Xml.Serialization;
 using Xunit;
+using V1 = OPUS.DataAccess.Dental.TandenV1;
+using V2 = OPUS.DataAccess.Dental.TandenV2;
+using V3 = OPUS.DataAccess.Dental.TandenV3;
 using V6 = OPUS.DataAccess.Dental.TandenV6;
 using V7 = OPUS.DataAccess.Dental.TandenV7;
 using V8 = OPUS.DataAccess.Dental.TandenV8;
@@ -45,10 +49,8 @@ namespace OPUS.Core.Tests
             throw new MissingMethodException(name);
         }
 
-        [Fact]
-        public void AV7ClaimAnswerListingFailedReimbursementsIsStoredAsADeniedClaim()
+        static DataSet ClaimAnswerTables()
         {
-            var facade = new OPUS.DataAccess.Dental.TandenFacade();
             var ds = new DataSet();
             ds.Tables.Add("ClaimResponse");
             ds.Tables["ClaimResponse"].Columns.Add("RequestID", typeof(Guid));
@@ -61,9 +63,22 @@ namespace OPUS.Core.Tests
             ds.Tables["ItemResult"].Columns.Add("ItemID", typeof(int));
             ds.Tables["ItemResult"].Columns.Add("ItemStatus", typeof(string));
             ds.Tables["ItemResult"].Columns.Add("ReimbursementComment", typeof(string));
+            return ds;
+        }
+
+        static DataRow StoredMessage()
+        {
             var stored = new DataTable();
             stored.Columns.Add("ReceivedTime", typeof(DateTime));
-            DataRow message = stored.Rows.Add(new DateTime(2024, 5, 2));
+            return stored.Rows.Add(new DateTime(2024, 5, 2));
+        }
+
+        [Fact]
+        public void AV7ClaimAnswerListingFailedReimbursementsIsStoredAsADeniedClaim()
+        {
+            var facade = new OPUS.DataAccess.Dental.TandenFacade();
+            var ds = ClaimAnswerTables();
+            DataRow message = StoredMessage();
             var paid = new V7.ClaimResponseType { requestid = Guid.NewGuid().ToString(), claimid = "41", claimamount = "" };
             var denied = new V7.ClaimResponseType
             {
@@ -78,6 +93,38 @@ namespace OPUS.Core.Tests
             Assert.Equal((short)OPUS.Main.FKResponseResultType.OK, Call(facade, "GetFKResponseResultType_V7", rows[0]["ClaimStatus"].ToString()));
             Assert.Equal((short)OPUS.Main.FKResponseResultType.NotOk, Call(facade, "GetFKResponseResultType_V7", rows[1]["ClaimStatus"].ToString()));
             Assert.Equal("D", ds.Tables["ItemResult"].Rows[0]["ItemStatus"]);
+        }
+
+        // An answer FK sent under the first schema, stored as the program stores it (binary image), is read as the V2
+        // answer it converts into; a V3 answer as it comes. Failed reimbursements make the claim "not ok" with the
+        // item denied; an answer without them makes it "ok".
+        [Fact]
+        public void FirstSchemaAndV3ClaimAnswersAreReadIntoTheClaimStatus()
+        {
+            var facade = new OPUS.DataAccess.Dental.TandenFacade();
+            var ds = ClaimAnswerTables();
+            var first = new V1.GetMessageResponseType
+            {
+                Item = new V1.ClaimResponseType
+                {
+                    requestid = Guid.NewGuid().ToString(), claimid = "42", claimamount = "350",
+                    failedreimbursement = new[] { new V1.ReimbursementType { itemid = "7", reimbursementcomment = "Saknar underlag" } }
+                }
+            };
+            var image = new MemoryStream();
+            new BinaryFormatter().Serialize(image, first);
+            image.Position = 0;
+            var v2 = (V2.GetMessageResponseType)(V1.GetMessageResponseType)new BinaryFormatter().Deserialize(image);
+            Call(facade, "AddClaimResponseRow_V2", new object[] { ds, (V2.ClaimResponseType)v2.Item, StoredMessage() });
+            Call(facade, "AddClaimResponseRow_V3", new object[] { ds,
+                new V3.ClaimResponseType { requestid = Guid.NewGuid().ToString(), claimid = "43", claimamount = "200" }, StoredMessage() });
+
+            DataRowCollection rows = ds.Tables["ClaimResponse"].Rows;
+            Assert.Equal((short)OPUS.Main.FKResponseResultType.NotOk, Call(facade, "GetFKResponseResultType_V2", rows[0]["ClaimStatus"].ToString()));
+            Assert.Equal(350m, rows[0]["ClaimAmount"]);
+            Assert.Equal(new object[] { 7, "D", "Saknar underlag" }, new[] { ds.Tables["ItemResult"].Rows[0]["ItemID"],
+                ds.Tables["ItemResult"].Rows[0]["ItemStatus"], ds.Tables["ItemResult"].Rows[0]["ReimbursementComment"] });
+            Assert.Equal((short)OPUS.Main.FKResponseResultType.OK, Call(facade, "GetFKResponseResultType_V3", rows[1]["ClaimStatus"].ToString()));
         }
 
         [Fact]
