@@ -197,6 +197,33 @@ namespace OPUS.UI.Dental
 			tvrlst.Show();
 			
 		}
+
+		public void CheckNecessaryFKParameters()
+		{
+
+            // An employee with a non-blank country code other than "SE" is identified by OrgNo.
+            // Blank or "SE" requires the displayed personal number instead.
+            if (OpusGlobal.Instance().ActiveEmployee.CountryCode != "" && OpusGlobal.Instance().ActiveEmployee.CountryCode != "SE")
+            {
+                if ((OpusGlobal.Instance().ActiveEmployee.OrgNo == ""))
+                    throw new OpusException("För att kunna kommunicera med försäkringskassan måste behandlarens personnummer anges i registerkortet!", OpusExceptionType.Invalid, OpusExceptionSubType.InvalidType);
+            }
+            else 
+            {
+                if ((OpusGlobal.Instance().ActiveEmployee.DisplayedPersonalNo == ""))
+                    throw new OpusException("För att kunna kommunicera med försäkringskassan måste behandlarens personnummer anges i registerkortet!", OpusExceptionType.Invalid, OpusExceptionSubType.InvalidType);
+            }
+
+			if(OpusGlobal.Instance().ActiveBusiness.ClinicNo=="")
+				throw new OpusException("För att kunna kontakta försäkringskassan måste Klinik ID anges i företagets registerkort!"); 
+			
+			if(OpusGlobal.Instance().ActiveBusiness.OrgNo=="")
+				throw new OpusException("För att kunna kontakta försäkringskassan måste organisationsnummer anges i registerkortet!"); 
+			
+			if(OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber=="")
+				throw new OpusException("För att kunna kontakta försäkringskassan måste personnummer anges för aktiv opusanvändare!"); 
+			
+		}
 	}
 
 

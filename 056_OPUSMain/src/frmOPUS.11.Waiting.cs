@@ -314,19 +314,6 @@ namespace OPUS.Main
             SetCustomerStatus();
         }
 
-        // waits for: CheckNecessaryFKParameters, which waits itself
-        private void OpusGlobal_CheckNecessaryFKParameters(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.CheckNecessaryFKParameters(sender, e);
-            }
-            catch (Exception err)
-            {
-                this.HandleError(err);
-            }
-        }
-
         // waits for: OpenSeTVR2008Conditions, which waits itself
         private void OpusGlobal_OpenSeTVR2008Conditions(object sender, OpusSeTVR2008ConditionsEventArgs e)
         {

@@ -898,5 +898,17 @@ namespace OPUS.Main
                 this.HandleError(err);
             }        
         }
+
+        private void OpusGlobal_CheckNecessaryFKParameters(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.CheckNecessaryFKParameters(sender, e);
+            }
+            catch (Exception err)
+            {
+                this.HandleError(err);
+            }
+        }
     }
 }

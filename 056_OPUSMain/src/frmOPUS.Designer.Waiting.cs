@@ -220,8 +220,6 @@ namespace OPUS.Main
         // frmOPUS.Written.cs
         private void WaitingHandlers_frmOPUS_Written_cs()
         {
-            // line 51 (after the lines above were moved)
-            _objGlobal.DelCheckNecessaryFKParameters = OpusGlobal_CheckNecessaryFKParameters;
             // line 50 (after the lines above were moved)
             _objGlobal.DelOpenCertificate = OpusGlobal_OpenCertificate;
             // line 49 (after the lines above were moved)

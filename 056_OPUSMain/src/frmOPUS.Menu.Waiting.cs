@@ -347,22 +347,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'UISeTVR2008' does not contain a definition for 'CheckNecessaryFKParameters' and no accessible extension method 'CheckNecessaryFKParameters' accepting a first argument of type 'UISeTVR2008' could be found
-        /// <summary>
-        /// Handles the Click-event for the UI:Necessary Forskottssystemet-Parameters.
-        /// </summary>
-        private void CheckNecessaryFKParameters(object sender, System.EventArgs e)
-        {
-            try
-            {
-                new UISeTVR2008().CheckNecessaryFKParameters();
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }
-
         // waits for: 'UISeTVR2008' does not contain a definition for 'ValidateRequest' and no accessible extension method 'ValidateRequest' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Validate a TVR.

@@ -1036,6 +1036,21 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the UI:Necessary Forskottssystemet-Parameters.
+        /// </summary>
+        private void CheckNecessaryFKParameters(object sender, System.EventArgs e)
+        {
+            try
+            {
+                new UISeTVR2008().CheckNecessaryFKParameters();
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }
     }
     #endregion frmOPUS
 }

@@ -48,6 +48,7 @@ namespace OPUS.Main
             _objGlobal.PatientOPGDateRefreshed += OpusGlobal_PatientOPGDateRefreshed;
             _objGlobal.PatientXRayDateRefreshed += OpusGlobal_PatientXRayDateRefreshed;
             _objGlobal.TeamsRefreshed += OpusGlobal_TeamsRefreshed;
+            _objGlobal.DelCheckNecessaryFKParameters = OpusGlobal_CheckNecessaryFKParameters;
             _objGlobal.UserMessage_ShowError = OpusGlobal_UserMessage_ShowError;
             _objGlobal.UserMessage_ShowInformation = OpusGlobal_UserMessage_ShowInformation;
             _objGlobal.UserMessage_ShowWarning = OpusGlobal_UserMessage_ShowWarning;

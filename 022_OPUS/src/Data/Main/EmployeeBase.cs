@@ -137,6 +137,11 @@ namespace OPUS.Data.Main
             get { return drActor != null ? OpusConvertDBNull.NullToShort(drActor["ToothSystem"]) : (short)0; }
             set { drActor["ToothSystem"] = value; }
         }
+        public string CountryCode
+        {
+            get { return drActor != null ? OpusConvertDBNull.NullToString(drActor["CountryCode"]) : ""; }
+            set { drActor["CountryCode"] = value; }
+        }
         public string ProviderID
         {
             get { return drActor != null ? OpusConvertDBNull.NullToString(drActor["ProviderID"]) : ""; }
