@@ -537,5 +537,31 @@ namespace OPUS.UI.Dental
                 UserMessage.ShowError(ex.Message);
             }
         }
+
+        private void mnuEditNotes_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                string sNotes = null;
+                string sLateReason = null;
+
+                //Klona ett dataset med bara journalen för denna patient.
+                DataSet dsPatientClaimMessage = _dsClaimMessage.Clone();
+
+                DataRow dr = ((DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem).Row;
+
+                //Importera raden med fx, SeClaimMessage.Notes.
+                dsPatientClaimMessage.Tables["SeClaimMessage"].ImportRow(dr);
+
+                frmEditTVRNotes fs = new frmEditTVRNotes(dsPatientClaimMessage);
+                if (fs.ShowDialog(ref sNotes, ref sLateReason) == DialogResult.OK)
+                {
+                    dr["Notes"] = sNotes;
+                    dr["LateReason"] = sLateReason;
+                    dr.AcceptChanges();
+                }
+            }
+            catch (Exception ex) { HandleError(ex); }
+        }
     }
 }

@@ -1850,6 +1850,7 @@ namespace OPUS.UI.Dental
             this.mnuCreateNote.Name = "mnuCreateNote";
             this.mnuCreateNote.Size = new System.Drawing.Size(190, 22);
             this.mnuCreateNote.Text = "Skapa notering";
+            this.mnuCreateNote.Click += new System.EventHandler(this.mnuCreateNote_Click);
             // 
             // cmdClose
             // 
@@ -1943,6 +1944,40 @@ namespace OPUS.UI.Dental
             this.cMenu1.ResumeLayout(false);
             this.ResumeLayout(false);
 
+        }
+
+        private void mnuCreateNote_Click(object sender, EventArgs e)
+        {
+            if (this.gridReimbursedClaim.CurrentCell == null)
+            {
+                return;
+            }
+
+            try
+            {
+                DataRowView drw = (DataRowView)this.gridReimbursedClaim.CurrentCell.OwningRow.DataBoundItem;
+
+                if (this.gridReimbursedClaim.Columns.Contains("SeClaimMessageID"))
+                {
+                    int seMessageID = Functions.NotDBNullInt(drw["SeClaimMessageID"]);
+
+                    string useNote = null;
+                    string claimID = null;
+
+                    frmEditTVRNotes noteForm = new frmEditTVRNotes(seMessageID, false);
+                    if (noteForm.ShowDialog(ref useNote, ref claimID) == System.Windows.Forms.DialogResult.OK )
+                    {
+                        // The note is written to the grid cell only, which updates the bound row
+                        // in the form's DataSet.
+                        this.gridReimbursedClaim["Notes", this.gridReimbursedClaim.CurrentCell.RowIndex].Value = useNote;
+                    }
+                }
+            }
+            catch (Exception error)
+            {
+                HandleError(error);
+
+            }
         }
 	}
 }

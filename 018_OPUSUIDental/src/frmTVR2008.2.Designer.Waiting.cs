@@ -6,8 +6,6 @@ namespace OPUS.UI.Dental
     {
         private void WaitingHandlers_frmTVR2008_2_Designer_cs()
         {
-            // frmTVR2008.2.Designer.cs line 299
-            this.btnEditNotes.Click += new System.EventHandler(this.btnEditNotes_Click);
             // frmTVR2008.2.Designer.cs line 667
             this.cmdSave.Click += new System.EventHandler(this.cmdSave_Click);
             // frmTVR2008.2.Designer.cs line 681

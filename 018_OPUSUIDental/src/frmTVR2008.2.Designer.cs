@@ -296,6 +296,7 @@ namespace OPUS.UI.Dental {
             this.btnEditNotes.TabIndex = 25;
             this.btnEditNotes.Text = "Ändra";
             this.btnEditNotes.UseVisualStyleBackColor = true;
+            this.btnEditNotes.Click += new System.EventHandler(this.btnEditNotes_Click);
             // 
             // txtNotes
             // 

@@ -1664,31 +1664,6 @@ namespace OPUS.UI.Dental
             }
         }
 
-        // from frmTVR2008.cs: CS0246 The type or namespace name 'frmEditTVRNotes' could not be found (are you missing a using d
-        private void btnEditNotes_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                string notes = null;
-                string teethNotes = null;
-                var frmNotes = new frmEditTVRNotes(_claim.dsTVR, false);
-                if (frmNotes.ShowDialog(ref notes, ref teethNotes) == DialogResult.OK)
-                {
-                    // Setting the text raises txtNotes_TextChanged, which copies the notes into
-                    // the claim.
-                    if (notes != null)
-                    {
-                        txtNotes.Text = notes;
-                    }
-                }
-
-            }
-            catch (Exception ex)
-            {
-                this.HandleError(ex);
-            }
-        }
-
         // from frmTVR2008.4.2.cs: CS0103 The name 'SubmitClaim_V8' does not exist in the current context
         private void SuperValidateTVR_V8(ref General.frmSynchronousStatusInfo frmStatus)
         {

@@ -682,5 +682,29 @@ namespace OPUS.UI.Dental
                 this.HandleError(ex);
             }
         }
+
+        private void btnEditNotes_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                string notes = null;
+                string teethNotes = null;
+                var frmNotes = new frmEditTVRNotes(_claim.dsTVR, false);
+                if (frmNotes.ShowDialog(ref notes, ref teethNotes) == DialogResult.OK)
+                {
+                    // Setting the text raises txtNotes_TextChanged, which copies the notes into
+                    // the claim.
+                    if (notes != null)
+                    {
+                        txtNotes.Text = notes;
+                    }
+                }
+
+            }
+            catch (Exception ex)
+            {
+                this.HandleError(ex);
+            }
+        }
     }
 }

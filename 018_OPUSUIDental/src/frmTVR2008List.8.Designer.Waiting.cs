@@ -20,10 +20,6 @@ namespace OPUS.UI.Dental
             this.mnuRollbackItem.Click += new System.EventHandler(this.mnuRollbackItem_Click);
             // frmTVR2008List.8.cs line 463
             this.mnuSetClaimID.Click += new System.EventHandler(this.mnuSetClaimID_Click);
-            // frmTVR2008List.8.cs line 493
-            this.mnuEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
-            // frmTVR2008List.8.cs line 514
-            this.mnuEditNotesAfterCheck.Click += new System.EventHandler(this.mnuEditNotes_Click);
             // frmTVR2008List.8.cs line 717
             this.mnuAfterCheck.Opening += new System.ComponentModel.CancelEventHandler(this.mnuAfterCheck_Opening);
             // frmTVR2008List.8.cs line 738
@@ -38,8 +34,6 @@ namespace OPUS.UI.Dental
             this.mnuPreAssesmentMarkAsFinished.Click += new System.EventHandler(this.mnuMarkAsReady_Click);
             // frmTVR2008List.8.cs line 912
             this.mnuPreAssesmentMarkAsNotFinished.Click += new System.EventHandler(this.mnuMarkAsNotReady_Click);
-            // frmTVR2008List.8.cs line 919
-            this.mnuPreAssementEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
         }
     }
 }

@@ -483,6 +483,7 @@ namespace OPUS.UI.Dental
             this.mnuEditNotes.Name = "mnuEditNotes";
             this.mnuEditNotes.Size = new System.Drawing.Size(359, 22);
             this.mnuEditNotes.Text = "Redigera noteringar";
+            this.mnuEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
             // 
             // mnuCorrection
             // 
@@ -503,6 +504,7 @@ namespace OPUS.UI.Dental
             this.mnuEditNotesAfterCheck.Name = "mnuEditNotesAfterCheck";
             this.mnuEditNotesAfterCheck.Size = new System.Drawing.Size(202, 22);
             this.mnuEditNotesAfterCheck.Text = "Redigera noteringar";
+            this.mnuEditNotesAfterCheck.Click += new System.EventHandler(this.mnuEditNotes_Click);
             // 
             // btnHandleInvoice
             // 
@@ -900,6 +902,7 @@ namespace OPUS.UI.Dental
             this.mnuPreAssementEditNotes.Name = "mnuPreAssementEditNotes";
             this.mnuPreAssementEditNotes.Size = new System.Drawing.Size(208, 22);
             this.mnuPreAssementEditNotes.Text = "Redigera noteringar";
+            this.mnuPreAssementEditNotes.Click += new System.EventHandler(this.mnuEditNotes_Click);
             // 
             // mnuCheckPreAssessmentResponse
             // 

@@ -111,33 +111,6 @@ namespace OPUS.UI.Dental
             catch (Exception ex) { UserMessage.ShowError(ex.Message); }
         }
 
-        // from FrmTVR2008List.6.cs: CS0246 The type or namespace name 'frmEditTVRNotes' could not be found
-        private void mnuEditNotes_Click(object sender, EventArgs e)
-        {
-            try
-            {
-                string sNotes = null;
-                string sLateReason = null;
-
-                //Klona ett dataset med bara journalen för denna patient.
-                DataSet dsPatientClaimMessage = _dsClaimMessage.Clone();
-
-                DataRow dr = ((DataRowView)gridTVRRows.CurrentCell.OwningRow.DataBoundItem).Row;
-
-                //Importera raden med fx, SeClaimMessage.Notes.
-                dsPatientClaimMessage.Tables["SeClaimMessage"].ImportRow(dr);
-
-                frmEditTVRNotes fs = new frmEditTVRNotes(dsPatientClaimMessage);
-                if (fs.ShowDialog(ref sNotes, ref sLateReason) == DialogResult.OK)
-                {
-                    dr["Notes"] = sNotes;
-                    dr["LateReason"] = sLateReason;
-                    dr.AcceptChanges();
-                }
-            }
-            catch (Exception ex) { HandleError(ex); }
-        }
-
         // from frmTVR2008List.3.cs: CS1061 'DentalWebService' does not contain a definition for 'GetSeFKPatientByActors'
         private void SubmitAndSaveClaim(ref DataSet dsTemp, ref DataSet dsWithErrors)
         {
