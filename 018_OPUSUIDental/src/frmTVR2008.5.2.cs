@@ -627,5 +627,73 @@ namespace OPUS.UI.Dental
                 fillFormData(tandvardsIntygsID);
             }
         }
+
+        private void ApplySio10T()
+        {
+            foreach (var treatment in _claim.Treatments)
+            {
+                var stbValue = 0;
+                // Without a response, every treatment is set to subsidy type 0 (ATE). With one, a
+                // treatment missing from the results throws on FirstOrDefault.
+                if (_sioValdationResponse != null)
+                {
+                    stbValue = Convert.ToInt16(_sioValdationResponse.ValidationResults.FirstOrDefault(row => row.Treatment.Id == treatment.Record_ID).EligibleForSpecialSubsidy);
+                }
+
+                treatment.Row["SubsidyType"] = stbValue;
+                treatment.Row["SubsidyTypeText"] = GetSubsityTypeText(stbValue);
+            }
+        }
+
+        private bool UpdateSio10T()
+        {
+            var currentCustomer = _opusGlb.ActiveCustomerHandler;
+            // Customers outside the IsCompentation67 range skip external validation and count as
+            // success.
+            if (!SioValidatorHelper.IsCompentation67(((MainActor)currentCustomer.Data).BirthDate))
+            {
+                return true;
+            }
+
+            var treatments = new List<SioValidationHttpClient.TreatmentDto>();
+
+            foreach (var a in _claim.Treatments)
+            {
+                int tooth = 0;
+                // A position that is not a number is sent as tooth 0.
+                int.TryParse(a.Position, out tooth);
+
+                object evaluation = a.Row["Referral"];
+
+                treatments.Add(new SioValidationHttpClient.TreatmentDto
+                {
+                    Id = a.Record_ID,
+                    ProcedureCode = a.TreatmentCode,
+                    ConditionCode = Convert.ToString(a.Row["DiagnosisCode"]),
+                    PriceType = !Convert.IsDBNull(evaluation) ? Convert.ToInt16(evaluation) : 0,
+                    Fee = Convert.ToDouble(a.Price),
+                    ToothPosition = tooth,
+                    TreatmentDate = a.TreatmentDate.ToString("yyyy-MM-dd")
+                });
+            }
+
+            // Age is the difference in calendar years only, so it can be one higher than the real
+            // age before the birthday.
+            var age = DateTime.Now.Year - ((MainActor)currentCustomer.Data).BirthDate.Year;
+            var succeed = false;
+            Cursor = Cursors.WaitCursor;
+            try
+            {
+                var sioClient = new SioValidationHttpClient();
+                _sioValdationResponse = sioClient.ValidateTreatmentsForSte(age, ((MainActor)currentCustomer.Data).BirthDate, treatments);
+                succeed = true;
+            }
+            catch
+            {
+            }
+            Cursor = Cursors.Default;
+
+            return succeed;
+        }
     }
 }

@@ -33,6 +33,8 @@ namespace OPUS.UI.Dental
         private DataSet dsFkPatient;
         // 007's classic service, as frmTVR2008List and frmOPUS reach it: the FK compensation (GetDentalCompensationSumTVR2008)
         private OPUS.Original.Service _objService = new OPUS.Original.Service();
+        // the special-subsidy validation's last answer (UpdateSio10T sets it from 022's SioValidationHttpClient, ApplySio10T reads it)
+        private OPUS.UI.Dental.Services.SioValidationHttpClient.ValidationResponse _sioValdationResponse;
 
         public frmTVR2008(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
             : this(patientHandler, claimMode)
