@@ -225,14 +225,6 @@ namespace OPUS.UI.Dental
         }
 
         /// <summary>
-        /// Anropar metoden som hanterar inskickade abonnemang.
-        /// </summary>
-        public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
-        {
-            return SystemGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V4(businessID, clinicID);
-        }
-
-        /// <summary>
         /// Kallar på metoden för att skicka en ny begäran gentemot Försäkringskassans Tandvårdsförsäkring V4
         /// </summary>
         public DialogResult TandenSubmitAndSaveClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate)

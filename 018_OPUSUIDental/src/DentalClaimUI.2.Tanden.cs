@@ -288,5 +288,13 @@ namespace OPUS.UI.Dental
             }
             return Guid.Empty;
         }
+
+        /// <summary>
+        /// Anropar metoden som hanterar inskickade abonnemang.
+        /// </summary>
+        public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
+        {
+            return SystemGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V4(businessID, clinicID);
+        }
     }
 }

@@ -73,13 +73,5 @@ namespace OPUS.Server.Facade
                 tFacade.LoginInfo = this.LoginInfo;
                 tFacade.TandenStatisticalVisitRequest_V4(strUserSSN, businessID, organizationNo, clinicID, country, displayedPersonalNo, euCertificate, passportNo, row, dataset);
             }
-
-            public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.ProcessDentalCareContractResponses_V4(businessID, clinicID);
-            }
     }
 }

@@ -603,5 +603,13 @@ namespace OPUS.Server.Facade
 
                 return tFacade.GetClaimMessageByClinicID_V4(clinicID);
             }
+
+            public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
+            {
+                TandenFacade tFacade = new TandenFacade();
+                tFacade.LoginInfo = this.LoginInfo;
+
+                return tFacade.ProcessDentalCareContractResponses_V4(businessID, clinicID);
+            }
     }
 }

@@ -129,14 +129,5 @@ namespace OPUS.WebService
                 country, displayedPersonalNo, euCertificate, passportNo);
 
         }
-
-        [System.Web.Services.WebMethod]
-        public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
-        {
-            OServer.Dental service = new OServer.Dental();
-            service.LoginInfo = this.LoginInfo;
-
-            return service.ProcessDentalCareContractResponses_V4(businessID, clinicID);
-        }
     }
 }

@@ -600,5 +600,14 @@ namespace OPUS.WebService
 
             return service.GetDentalExaminationById_V4(ExaminationID);
         }
+
+        [System.Web.Services.WebMethod]
+        public DataSet ProcessDentalCareContractResponses_V4(int businessID, string clinicID)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            return service.ProcessDentalCareContractResponses_V4(businessID, clinicID);
+        }
     }
 }

@@ -828,6 +828,10 @@ namespace OPUS.DataAccess.Dental.TandenV4 {
         D,
         
         M,
+        
+        // written from TandenFacade.TandenV4.2's contract answers, which read it as "N" (normal)
+        [System.Xml.Serialization.XmlEnumAttribute("N")]
+        Item0,
     }
 
     // written as SendAttachmentRequest2Type (DataAccess/Dental/TandenV5/TANDEN-V6.cs) has it
