@@ -296,5 +296,98 @@ namespace OPUS.UI.Dental
         {
             return SystemGlobal.Instance().DentalWebService.ProcessDentalCareContractResponses_V4(businessID, clinicID);
         }
+
+        /// <summary>
+        /// Skickar in abonnemangsbegäran TVR2008 version V4
+        /// </summary>
+        public DialogResult TandenSubmitDentalCareContracts_V4(DataSet dsContracts)
+        {
+            OpusGlobal opusGlobal = OpusGlobal.Instance();
+            DialogResult accept = UserMessage.ShowQuestion(GetTestimonalMessage());
+            if (accept != DialogResult.Yes)
+            {
+                return accept;
+            }
+
+            PatientHandler ph = null;
+            DataRow row = null;
+            List<string> diagnosis = new List<string>();
+            string pOrgNo = opusGlobal.ActiveBusiness.OrgNo;
+            // int.Parse throws FormatException when the active clinic number is not a plain
+            // integer.
+            int activeClinicID = int.Parse(opusGlobal.ActiveBusiness.ClinicNo);
+
+            int clinicID = 0;
+            int patientActorID = 0;
+
+            for (int i = 0; i < dsContracts.Tables["SeDentalCareContract"].Rows.Count; i++)
+            {
+                row = dsContracts.Tables["SeDentalCareContract"].Rows[i];
+
+                string organizationNumber = Functions.NotDBNullString(row["OrganizationNumber"]);
+                clinicID = Functions.NotDBNullInt(row["ClinicID"]);
+
+                // Organization numbers are compared with dashes removed, so "12-34" matches
+                // "1234". The throw stops the whole loop, and contracts in earlier rows have
+                // already been sent.
+                if (organizationNumber.Replace("-", "") != pOrgNo.Replace("-", "") || clinicID != activeClinicID)
+                {
+                    throw new OpusException("Aktiv klinik försöker skicka en annan kliniks abonnemang till Försäkringskassan");
+                }
+
+                // Rows that already have a SubmitDate are skipped entirely. ph is set only for
+                // unsent rows, and both sending branches below require that as well.
+                if (row["SubmitDate"] == DBNull.Value)
+                {
+                    patientActorID = int.Parse(row["PatientActor_ID"].ToString());
+                    if (patientActorID == opusGlobal.ActiveCustomer.ActorID)
+                    {
+                        ph = (PatientHandler)opusGlobal.ActiveCustomerHandler;
+                    }
+                    else
+                    {
+                        ph = new PatientHandler(patientActorID, false);
+                    }
+                }
+
+                // With no DentalCareContractID yet, the row is sent as a new contract together
+                // with the diagnosis codes collected for it.
+                if (row["SubmitDate"] == DBNull.Value && row["DentalCareContractID"] == DBNull.Value)
+                {
+                    foreach (DataRow diagnosisRow in dsContracts.Tables["SeDentalCareContractDiagnosis"].Select("SeDentalCareContract_ID = " + row["SeDentalCareContractID"].ToString()))
+                    {
+                        diagnosis.Add(diagnosisRow["DiagnosisCode"].ToString());
+                    }
+                    opusGlobal.DentalWebService.TandenSubmitDentalCareContract_V4(row, diagnosis, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                }
+                else if (row["SubmitDate"] == DBNull.Value && row["DentalCareContractID"] != DBNull.Value)
+                {
+                    // An existing contract with a cancellation or a changed end date is sent as a
+                    // modification. Otherwise it is sent as a subscription update.
+                    if (row["CancelContract"] != DBNull.Value || row["ChangedEndDate"] != DBNull.Value)
+                    {
+                        // Each call gets a one-row copy of the set, so the service sees only this
+                        // contract. Rows[0] of Tables[0] is that row only while
+                        // SeDentalCareContract is the first table in the schema.
+                        DataSet dscsi = dsContracts.Clone();
+                        dscsi.Tables["SeDentalCareContract"].ImportRow(row);
+                        opusGlobal.DentalWebService.TandenModifyDentalCareContract_V4(dscsi.Tables[0].Rows[0], ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                    }
+                    else
+                    {
+                        DataSet dscsi = dsContracts.Clone();
+                        dscsi.Tables["SeDentalCareContract"].ImportRow(row);
+                        opusGlobal.DentalWebService.TandenUpdateSubscription_V4(int.Parse(row["Business_ID"].ToString()), pOrgNo, ref dscsi, ph.Data.CountryCode, ph.Data.DisplayedPersonalNo, ph.Data.EUCertificateNo, ph.Data.PassportNo);
+                    }
+                }
+                // The diagnosis list is shared across rows and is emptied here. Without this, the
+                // codes of one contract would be sent with the next.
+                diagnosis.Clear();
+            }
+
+            // accept is always Yes here, because any other answer leaves the method before a row
+            // is read.
+            return accept;
+        }
     }
 }

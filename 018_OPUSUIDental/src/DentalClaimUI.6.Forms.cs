@@ -33,17 +33,6 @@ namespace OPUS.UI.Dental
                 return new OpusDialogResult(DialogResult.Cancel, -1);
         }		
 
-        public DialogResult OpenDentalCareContract2008List(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
-        {
-            frmSubscription2008List dcc = new frmSubscription2008List();
-            return dcc.ShowDialog();
-        }
-
-        public Form GetDentalCareContract2008ListForm()
-		{
-			return new frmSubscription2008List();
-		}
-
 		public void OpenCertificateList(Form parentForm)
 		{
 			// Measurement is paused while the modal list is open, so time spent in the dialog is

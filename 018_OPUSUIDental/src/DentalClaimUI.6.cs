@@ -224,6 +224,17 @@ namespace OPUS.UI.Dental
 				throw new OpusException("För att kunna kontakta försäkringskassan måste personnummer anges för aktiv opusanvändare!"); 
 			
 		}
+
+        public DialogResult OpenDentalCareContract2008List(int tvrID, PatientHandler patientHandler, FKClaimMode claimMode)
+        {
+            frmSubscription2008List dcc = new frmSubscription2008List();
+            return dcc.ShowDialog();
+        }
+
+        public Form GetDentalCareContract2008ListForm()
+		{
+			return new frmSubscription2008List();
+		}
 	}
 
 

@@ -380,5 +380,27 @@ namespace OPUS.Server.Facade
             tandenFacade.LoginInfo = LoginInfo;
             return tandenFacade.TandenTestRoundTrip_V4(strUserSSN, businessID, organizationNumber, clinicID, dentistID);
         }
+
+        /// <summary>
+        /// ds is passed by ref, so after the call the caller's variable can point to a different
+        /// DataSet.
+        /// </summary>
+        public Guid TandenUpdateSubscription_V4(string strUserSSN, int businessID, string organizationNumber, ref DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = this.LoginInfo;
+            return tandenFacade.TandenUpdateSubscription_V4(strUserSSN, businessID, organizationNumber, ref ds, country, displayedPersonalNo, euCertificate, passportNo);
+        }
+
+        /// <summary>
+        /// The data-layer method name differs in case ("Dentalcare" versus "DentalCare") from the
+        /// submit call. Keep the exact name when editing.
+        /// </summary>
+        public Guid TandenModifyDentalCareContract_V4(DataRow contractRow, string strUserSSN, int businessID, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            OPUS.DataAccess.Dental.TandenFacade tandenFacade = new OPUS.DataAccess.Dental.TandenFacade();
+            tandenFacade.LoginInfo = LoginInfo;
+            return tandenFacade.TandenModifyDentalCareContract_V4(contractRow, strUserSSN, businessID, country, displayedPersonalNo, euCertificate, passportNo);
+        }
     }
 }

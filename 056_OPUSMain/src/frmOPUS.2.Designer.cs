@@ -829,6 +829,7 @@ namespace OPUS.Main
             this.mnuDentalCareContract2008list.Size = new System.Drawing.Size(248, 22);
             this.mnuDentalCareContract2008list.Text = "FK Abonnemang Skicka/Ta emot";
             this.mnuDentalCareContract2008list.Visible = false;
+            this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
             // mnuFKTVR2008List
             this.mnuFKTVR2008List.Name = "mnuFKTVR2008List";
             this.mnuFKTVR2008List.Size = new System.Drawing.Size(248, 22);

@@ -41,8 +41,6 @@ namespace OPUS.Main
             this.mnuTreatmentPeriod.Click += new System.EventHandler(this.mnuTreatmentPeriod_Click);
             // line 823
             this.mnuTreatmentPeriod2.Click += new System.EventHandler(this.mnuTreatmentPeriod2_Click);
-            // line 847
-            this.mnuDentalCareContract2008list.Click += new System.EventHandler(this.OpenDentalCareContract2008List);
             // line 885
             this.menuPrint.DropDownOpening += new System.EventHandler(this.menuCommon_DropDownOpening);
             // line 907

@@ -249,37 +249,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: 'frmSubscription2008List' is a variable but is used like a type
-        /// <summary>
-        /// Handles the Click-event for the UI: Subscriptions - List.
-        /// </summary>
-        private void OpenDentalCareContract2008List(object sender, System.EventArgs e)
-        {
-            try
-            {
-                this.Refresh();
-
-                // Only one subscription list is kept. An open one is reloaded, not recreated.
-                frmSubscription2008List frmSubscription2008List = (frmSubscription2008List)this.GetOpenedForm(typeof(frmSubscription2008List));
-                
-                if (frmSubscription2008List == null)
-                {
-                    frmSubscription2008List = (frmSubscription2008List)new UISeTVR2008().GetDentalCareContract2008ListForm();
-                }
-                else
-                {
-                    frmSubscription2008List.Reload();
-
-                }
-                // open the listform
-                this.OpenForm(frmSubscription2008List, true);
-            }
-            catch (Exception ex)
-            {
-                HandleError(ex);
-            }
-        }//End Method
-
         // waits for: 'UISeTVR2008' does not contain a definition for 'OpenCertificate' and no accessible extension method 'OpenCertificate' accepting a first argument of type 'UISeTVR2008' could be found
         /// <summary>
         /// Handles the Click-event for the UI: Cost Analysis/Certificate.

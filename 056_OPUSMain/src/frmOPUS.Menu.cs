@@ -1051,6 +1051,36 @@ namespace OPUS.Main
                 HandleError(ex);
             }
         }
+
+        /// <summary>
+        /// Handles the Click-event for the UI: Subscriptions - List.
+        /// </summary>
+        private void OpenDentalCareContract2008List(object sender, System.EventArgs e)
+        {
+            try
+            {
+                this.Refresh();
+
+                // Only one subscription list is kept. An open one is reloaded, not recreated.
+                frmSubscription2008List frmSubscription2008List = (frmSubscription2008List)this.GetOpenedForm(typeof(frmSubscription2008List));
+                
+                if (frmSubscription2008List == null)
+                {
+                    frmSubscription2008List = (frmSubscription2008List)new UISeTVR2008().GetDentalCareContract2008ListForm();
+                }
+                else
+                {
+                    frmSubscription2008List.Reload();
+
+                }
+                // open the listform
+                this.OpenForm(frmSubscription2008List, true);
+            }
+            catch (Exception ex)
+            {
+                HandleError(ex);
+            }
+        }//End Method
     }
     #endregion frmOPUS
 }

@@ -330,12 +330,6 @@ namespace OPUS.Main
             }
         }
 
-        // waits for: OpenDentalCareContract2008List, which waits itself
-        private void mnuDentalCareContract2008list_Click(object sender, EventArgs e)
-        {
-          OpenDentalCareContract2008List(sender, e);
-        }
-
         // waits for: PrintPersonalDataActPrintOut, which waits itself
         private void mnuPersDataActPrOut_Click(System.Object sender, System.EventArgs e)
         {

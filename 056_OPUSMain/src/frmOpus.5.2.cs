@@ -946,5 +946,10 @@ namespace OPUS.Main
         {
             OpenTVR2008List(new OpenTVR008ListEventArgs(false, "", false));
         }
+
+        private void mnuDentalCareContract2008list_Click(object sender, EventArgs e)
+        {
+          OpenDentalCareContract2008List(sender, e);
+        }
     }
 }

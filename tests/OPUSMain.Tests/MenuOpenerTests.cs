@@ -22,6 +22,7 @@ namespace OPUSMain.Tests
         [InlineData("mnuAutomaticRecall", "OpenArchiveList")]           // Tools > Automatic recall
         [InlineData("mnuAlveniaTreatmentGroups", "frm_BehGrupper")]     // ALVENIA > Treatment groups
         [InlineData("mnuFKTVR2008List", "OpenTVR2008List")]             // Accounting > FK send/receive: 018's claim list
+        [InlineData("mnuDentalCareContract2008list", "frmSubscription2008List_Load")] // Accounting > FK care contracts: the list opens
         public void MenuItemReachesItsOpener(string item, string reached)
         {
             using (var main = new frmOPUS(new string[0]))

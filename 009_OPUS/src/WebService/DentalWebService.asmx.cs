@@ -609,5 +609,28 @@ namespace OPUS.WebService
 
             return service.ProcessDentalCareContractResponses_V4(businessID, clinicID);
         }
+
+        [System.Web.Services.WebMethod]
+        public Guid TandenModifyDentalCareContract_V4(DataRow contractRow, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            int businessLicenseID = ((OData.Main.Actor)OpusGlobal.Instance().ActiveBusiness).ActorID;
+
+            return service.TandenModifyDentalCareContract_V4(contractRow, personalIdentityNumber, businessLicenseID, country, displayedPersonalNo, euCertificate, passportNo);
+        }
+
+        [System.Web.Services.WebMethod]
+        public Guid TandenUpdateSubscription_V4(int businessID, string organizationNumber, ref DataSet ds, string country, string displayedPersonalNo, string euCertificate, string passportNo)
+        {
+            OServer.Dental service = new OServer.Dental();
+            service.LoginInfo = this.LoginInfo;
+
+            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+
+            return service.TandenUpdateSubscription_V4(personalIdentityNumber, businessID, organizationNumber, ref ds, country, displayedPersonalNo, euCertificate, passportNo);
+        }
     }
 }

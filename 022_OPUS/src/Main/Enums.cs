@@ -511,6 +511,8 @@ namespace OPUS.Main
         WRITE = Create | Modify,
         // Read as Write by 006 (frmPatientCategory), 018 and 055: the same right as WRITE.
         Write = WRITE,
+        // 018's frmSubscription2008List asks for the right to read and write the care contracts.
+        ReadWrite = Read | WRITE,
         View_Protected = 1024,
         Levittivarning = 2048,
         // Written from 067 (PermissionProvider, WizardForm, ButtonPanel, frmPrintSettings): None is no permission set

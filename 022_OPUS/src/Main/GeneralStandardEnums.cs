@@ -177,7 +177,11 @@ namespace OPUS.Main
         // with the numbers its siblings _V6/_V7 store for them
         PartOk = 3,
         PreAssessmentDenied = PartOfSubscription,
-        PreAssessmentOk = StatusLDeclinedDueToLateSubmission
+        PreAssessmentOk = StatusLDeclinedDueToLateSubmission,
+        // 018's frmSubscription2008List: a contract's answer fetch (TandenGetMessage_Vn) gives None for an empty
+        // queue (sent, no answer); a rejection is an answer as an acceptance is
+        SubmittedNoAnswer = None,
+        AutomaticRejection = NotOk
     }
 
     public enum FKRfrStatus

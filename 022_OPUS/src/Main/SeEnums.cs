@@ -62,4 +62,22 @@ namespace OPUS.Main
     {
         RaintgenAttachment = 1000
     }
+
+    // Written from 018's frmSubscription2008List: a care contract message's ReceivedStatus, which the facade writes as
+    // the FKResponseResultType numbers of the claims (ProcessDentalCareContractResponses_Vn: 1 answered, NotOk 2 for an
+    // error answer; reset to 0 unanswered); manual settlement as the claims' manual handling (4).
+    public enum SeDentalCareContractStatus
+    {
+        New = 0,
+        Confirmed = 1,
+        BasicError = 2,
+        ManualSettlement = 4
+    }
+
+    // Written from 018's frmSubscription2008List, which reads the contract's ReceivedStatus/RfrStatus 1 as yes and 0 as no.
+    public enum YesNo
+    {
+        No = 0,
+        Yes = 1
+    }
 }

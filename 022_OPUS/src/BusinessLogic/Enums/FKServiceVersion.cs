@@ -80,6 +80,14 @@ namespace OPUS.BusinessLogic.Enums
         // 007's frmJrLinje.GetATBNumber (s8): interface 2.0 counts the ATB amounts, 2.2 and later flag them; the first two
         // interface-2 versions in order.
         Version20 = VersionFKInterface2ab_1,
-        Version22 = VersionFKInterface2ab_2
+        Version22 = VersionFKInterface2ab_2,
+        // 018's frmSubscription2008List: the FK release dates, each dispatching to _V2 .. _V8 as the names above
+        R20080902 = VersionFKInterface2ab_1,
+        R20090410 = VersionFKInterface2ab_2,
+        R20091001 = VersionFKInterface2b_1,
+        R20100512 = VersionFKInterface2b_2,
+        R20111001 = VersionFKInterface2b_3,
+        R20140220 = VersionFKInterface2b_5,
+        R20170331 = VersionFKInterface2b_8
     }
 }

@@ -31,6 +31,39 @@ namespace OPUS.DataAccess
             set { this._loginInfo = value; }
         }
 
+        // Written from its callers (TandenFacade_V4.Waits.Waits.cs: base.GetOpusException_V4 with a V4 error answer), as
+        // the facade's twins GetOpusException_V3/_V8 build the exception: the error texts as its message when asked, each
+        // error a row of its ErrorTable.
+        public OpusException GetOpusException_V4(OPUS.DataAccess.Dental.TandenV4.ErrorResponseType errorResponse, bool createErrorMessage)
+        {
+            OpusException returnException = new OpusException("");
+            System.Data.DataRow errorRow = null;
+            string errorMessage = "";
+
+            if (errorResponse.error != null)
+            {
+                if (createErrorMessage == true)
+                {
+                    for (int errorIndex = 0; errorIndex < errorResponse.error.Length; errorIndex++)
+                    {
+                        errorMessage = errorMessage + errorResponse.error[errorIndex].errortext + "\n";
+                    }
+                }
+
+                returnException = new OpusException(errorMessage);
+
+                for (int errorIndex = 0; errorIndex < errorResponse.error.Length; errorIndex++)
+                {
+                    errorRow = returnException.ErrorTable.NewRow();
+                    errorRow["ErrorCode"] = errorResponse.error[errorIndex].errorcode;
+                    errorRow["Errortext"] = errorResponse.error[errorIndex].errortext;
+                    errorRow["ErrorDetail"] = errorResponse.error[errorIndex].errordetails;
+                    returnException.ErrorTable.Rows.Add(errorRow);
+                }
+            }
+            return returnException;
+        }
+
         #endregion
 
         #region Methods:Private
