@@ -1,11 +1,7 @@
 // Members of frmTVR2008 that wait, moved unchanged out of the pieces that build (each marked with its piece and first
-// error); left out of the build. Re-tried (s7) with the field _objService given and the V3 save/validate calls
-// (DentalClaimUI.7.Tanden.V3.cs): 22 went back to their pieces, 43 wait.
-// They wait for: the UISeTVR2008 Tanden members in the left-out .Tanden.Waits pieces (ValidateRequest_V2..V8,
-// TandenSaveClaimRequest_V4, TandenSubmitAndSaveClaimRequest_V4/_V8, TandenPreAssessmentClaimRequest_V4/_V6/_V7);
-// ProcessClaimResponses_V2 and the request-id form of ProcessClaimResponses_V3 (TandenGetMessageAndProcessClaimResponses);
-// DentalWebService.CountPreviousClaims_V4; the SIO validation client
-// (_sioValdationResponse), frmEditTVRNotes and RefreshFKFileStatusInfo, which stand nowhere; or for members here.
+// error); left out of the build. They wait for the UISeTVR2008 Tanden members in the left-out .Tanden.Waits pieces
+// (ValidateRequest_V2..V8, TandenSaveClaimRequest_V4, TandenSubmitAndSaveClaimRequest_V4/_V8,
+// TandenPreAssessmentClaimRequest_V4/_V6/_V7), for RefreshFKFileStatusInfo, which stands nowhere, or for members here.
 // Members marked "written" are frmTVR2008.Written.cs's handlers of the designer's buttons, which dispatch to waiting members.
 using System;
 using System.Collections.Generic;
