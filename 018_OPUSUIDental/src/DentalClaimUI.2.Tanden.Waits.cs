@@ -191,7 +191,7 @@ namespace OPUS.UI.Dental
                     {
                         for (int i = 0; i < response.itemresult.Length; i++)
                         {
-                            if (response.itemresult[i].status == OPUS.DataAccess.Dental.TandenV5.ValidateClaimItemStatusType.Rejected)
+                            if (response.itemresult[i].status == OPUS.DataAccess.Dental.TandenV5.ValidateClaimItemStatusType.D)
                             {
                                 success = false;
                             }

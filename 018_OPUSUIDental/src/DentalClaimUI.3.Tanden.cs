@@ -665,5 +665,117 @@ string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount,
                 return System.Guid.Empty;
             }
         }
+
+        /// <summary>
+        /// Validate the Tandvårdsersättningen Claims
+        /// </summary>
+        /// <param name="dsClaim">the claim to validate</param>
+        /// <returns></returns>
+        public object ValidateRequest_V6(DataSet dsClaim, int noOfATBUsage, decimal ATBAmount, decimal STBAmount, int STBCause, bool setTeeth, int teethCount, int untreatedTeehCount, bool resetHighCost,
+            bool setPlannedTreatmentDate, DateTime plannedTreatmentDate, FKClaimMode claimMode, Form parent, bool showValidatedOkMsg)
+        {
+            ValidateClaimResponse4Type claimQuery = null;
+
+            frmSynchronousStatusInfo frm = new frmSynchronousStatusInfo(1);
+            try
+            {
+                string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
+                // The provider number is sent without hyphens. For an employee with a non-empty
+                // country code other than SE, the organisation number is used instead.
+                string socialInsuranceNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+                if (_opusGlb.ActiveEmployee.CountryCode != "" && _opusGlb.ActiveEmployee.CountryCode != "SE")
+                    socialInsuranceNo = ((MainActor)_opusGlb.ActiveEmployee).OrgNo;
+
+                // With no claim row the method returns null without showing the status form or
+                // calling the validation.
+                if (dsClaim.Tables["SeClaimMessage"].Rows.Count > 0)
+                {
+                    frm.Show();
+                    // Lets the status form paint before the blocking web service call.
+                    Application.DoEvents();
+                    DataRow drClaim = dsClaim.Tables["SeClaimMessage"].Rows[0];
+                    drClaim["ClinicID"] = clinicNo;
+                    drClaim["ProviderSocialInsuranceNo"] = socialInsuranceNo;
+                    // Teeth counts are written only when asked. Otherwise the values already in
+                    // the row are kept.
+                    if (setTeeth)
+                    {
+                        drClaim["TeethCount"] = teethCount;
+                        drClaim["UntreatedTeethCount"] = untreatedTeehCount;
+                    }
+                    drClaim["ATBUsageCount"] = noOfATBUsage;
+                    drClaim["ATBAmount"] = ATBAmount;
+                    // STB amount and cause are written only for a positive cause. A cause of 0
+                    // leaves any earlier STB values untouched.
+                    if (STBCause > 0)
+                    {
+                        drClaim["STBAmount"] = STBAmount;
+                        drClaim["STBCause"] = STBCause;
+                    }
+                    drClaim["HighCostResetFlag"] = resetHighCost;
+
+                    if (dsClaim.Tables["SEClaimMessageTreatments"].Rows.Count > 0)
+                    {
+                        foreach (DataRow dr in dsClaim.Tables["SEClaimMessageTreatments"].Rows)
+                        {
+                            // Rows whose id is not positive have not been stored yet. SetAdded
+                            // only works on a row in the Unchanged state, so AcceptChanges runs
+                            // first. The row then ends up Added and is sent as a new treatment.
+                            if (Functions.NotDBNullInt(dr["SEClaimMessageTreatmentsID"]) <= 0)
+                            {
+                                dr.AcceptChanges();
+                                dr.SetAdded();
+                            }
+                            if (setPlannedTreatmentDate)
+                            {
+                                // The same planned date is applied to every treatment row, new or
+                                // existing.
+                                dr["PlannedTreatmentDate"] = plannedTreatmentDate;
+                            }
+                        }
+                    }
+                    string orgNo = ((MainActor)_opusGlb.ActiveBusiness).OrgNo;
+                    claimQuery = this.TandenValidateClaimRequest_V6(orgNo, ref dsClaim, claimMode);
+                    frm.Close();
+                    bool authToContinue = true;
+                    if (claimQuery.itemresult != null)
+                    {
+                        for (int i = 0; i < claimQuery.itemresult.Length; i++)
+                        {
+                            // A single D (denied) item marks the whole validation as not approved.
+                            if (claimQuery.itemresult[i].status == ValidateClaimItemStatusType.D)
+                            {
+                                authToContinue = false;
+                            }
+                        }
+                    }
+                    // The approval message can be suppressed, but the not-approved message is
+                    // always shown.
+                    if (authToContinue & showValidatedOkMsg)
+                    {
+                        UserMessage.ShowInformation(parent, "Valideringen är godkänd enligt Försäkringskassans valideringsmotor.\nValideringen hanterar ej undantag i regelverket och vid en efterhandskontroll kan Försäkringskassans beslut revideras.");
+                    }
+                    else if (!authToContinue)
+                    {
+                        UserMessage.ShowInformation(parent, "Valideringen är färdig. Resultatet blev ej godkänt av FK.");
+                    }
+                }
+                return claimQuery;
+
+            }
+            catch (OpusException ex)
+            {
+                frm.Close();
+                throw ex;
+            }
+            finally
+            {
+                // Closing here also covers exceptions other than OpusException.
+                if (frm != null)
+                {
+                    frm.Close();
+                }
+            }
+        }
     }
 }

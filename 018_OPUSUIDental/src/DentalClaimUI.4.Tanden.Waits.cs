@@ -143,7 +143,7 @@ namespace OPUS.UI.Dental
                     {
                         for (int i = 0; i < validateResponse.itemresult.Length; i++)
                         {
-                            if (validateResponse.itemresult[i].status == ValidateClaimItemStatusType.rejected)
+                            if (validateResponse.itemresult[i].status == ValidateClaimItemStatusType.D)
                                 validationApproved = false;
                         }
                     }

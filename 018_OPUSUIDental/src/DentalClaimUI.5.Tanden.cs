@@ -437,5 +437,112 @@ namespace OPUS.UI.Dental
         {
             return _opusGlb.DentalWebService.TandenGetSubmitClaimResponse_V7(businessID);
         }
+
+        /// <summary>
+        /// Stamps clinic, provider, tooth, ATB/STB and high-cost values onto the first
+        /// SeClaimMessage row and validates it. Returns null when the dataset holds no claim row.
+        /// Only the first claim row is changed, even if there are more.
+        /// </summary>
+        public object ValidateRequest_V8(System.Data.DataSet dsClaim, int noOfATBUsage, decimal ATBAmount, decimal STBAmount, int STBCause,
+            bool setTeeth, int teethCount, int untreatedTeehCount, bool resetHighCost, bool setPlannedTreatmentDate, DateTime plannedTreatmentDate,
+            FKClaimMode claimMode, Form parent, bool showValidatedOkMsg)
+        {
+            ValidateClaimResponse6Type validationResult = null;
+            frmSynchronousStatusInfo fc = new frmSynchronousStatusInfo(1);
+            try
+            {
+                string clinicNo = _opusGlb.ActiveBusiness.ClinicNo;
+                // Dashes are stripped from the personal number. For a provider whose country code
+                // is set and is not "SE", the organisation number is sent instead.
+                string socSecNo = _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+                if (_opusGlb.ActiveEmployee.CountryCode != "" && _opusGlb.ActiveEmployee.CountryCode != "SE")
+                    socSecNo = _opusGlb.ActiveEmployee.OrgNo;
+
+
+                if (dsClaim.Tables["SeClaimMessage"].Rows.Count > 0)
+                {
+                    // DoEvents lets the status form paint before the synchronous validation call
+                    // blocks the UI thread.
+                    fc.Show();
+                    System.Windows.Forms.Application.DoEvents();
+
+                    DataRow drClaim = dsClaim.Tables["SeClaimMessage"].Rows[0];
+
+                    drClaim["ClinicID"] = clinicNo;
+                    drClaim["ProviderSocialInsuranceNo"] = socSecNo;
+
+                    if (setTeeth)
+                    {
+                        drClaim["TeethCount"] = teethCount;
+                        drClaim["UntreatedTeethCount"] = untreatedTeehCount;
+                    }
+                    drClaim["ATBUsageCount"] = noOfATBUsage;
+                    drClaim["ATBAmount"] = ATBAmount;
+                    // STB amount and cause are written only together, and only for a positive
+                    // cause. Otherwise any STB values already on the row are left as they are.
+                    if (STBCause > 0)
+                    {
+                        drClaim["STBAmount"] = STBAmount;
+                        drClaim["STBCause"] = STBCause;
+                    }
+                    drClaim["HighCostResetFlag"] = resetHighCost;
+                    if (dsClaim.Tables["SEClaimMessageTreatments"].Rows.Count > 0)
+                    {
+                        foreach (DataRow item in dsClaim.Tables["SEClaimMessageTreatments"].Rows)
+                        {
+                            // A treatment with a missing or non-positive ID has not been stored
+                            // yet. SetAdded is only allowed on an Unchanged row, so AcceptChanges
+                            // comes first. Together they force the row into the Added state
+                            // whatever state it had before.
+                            if (Functions.NotDBNullInt(item["SEClaimMessageTreatmentsID"]) <= 0)
+                            {
+                                item.AcceptChanges();
+                                item.SetAdded();
+                            }
+                            if (setPlannedTreatmentDate)
+                                item["PlannedTreatmentDate"] = plannedTreatmentDate;
+                        }
+                    }
+
+                    string businessNo = _opusGlb.ActiveBusiness.OrgNo;
+                    validationResult = TandenValidateClaimRequest_V8(businessNo, ref dsClaim, claimMode);
+
+                    fc.Close();
+
+                    // Validation counts as not approved only when some item comes back with status
+                    // D (denied). Other item statuses do not change the message shown.
+                    bool okStatus = true;
+                    if (validationResult.itemresult != null)
+                        for (int i = 0; i < validationResult.itemresult.Length; i++)
+                            if (validationResult.itemresult[i].status == ValidateClaimItemStatusType.D)
+                                okStatus = false;
+
+                    // The approval message is optional through showValidatedOkMsg. The rejection
+                    // message is always shown.
+                    if (okStatus && showValidatedOkMsg)
+                    {
+                        UserMessage.ShowInformation(parent, "Valideringen är godkänd enligt Försäkringskassans valideringsmotor.\n" +
+                            "Valideringen hanterar ej undantag i regelverket och vid en efterhandskontroll kan Försäkringskassans beslut revideras.");
+                    }
+                    else if (!okStatus)
+                    {
+                        UserMessage.ShowInformation(parent, "Valideringen är färdig. Resultatet blev ej godkänt av FK.");
+                    }
+                }
+                return validationResult;
+
+            }
+            catch (OpusException ex)
+            {
+                fc.Close();
+                throw ex;
+            }
+            finally
+            {
+                // Closing here covers every exit path. fc is always assigned before the try, so
+                // the null check never skips the close.
+                if (null != fc) fc.Close();
+            }
+        }
     }
 }

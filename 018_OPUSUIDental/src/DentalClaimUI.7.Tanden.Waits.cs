@@ -85,7 +85,7 @@ namespace OPUS.UI.Dental
                     {
                         for (int i = 0; i < vcr.itemresult.Length; i++)
                         {
-                            if (vcr.itemresult[i].status == OPUS.DataAccess.Dental.TandenV4.ValidateClaimItemStatusType.Errors)
+                            if (vcr.itemresult[i].status == OPUS.DataAccess.Dental.TandenV4.ValidateClaimItemStatusType.D)
                             {
                                 successfull = false;
                             }
@@ -184,129 +184,6 @@ namespace OPUS.UI.Dental
             if (validateResponse != null)
                 return TandenSaveClaimRequest_V3(dsToValidate, validateResponse, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, 0.0m);
             return dsToValidate;
-        }
-
-        /// <summary>
-        /// Updates DataSet before validate request 
-        /// </summary>
-        /// <param name="dsClaim"></param>
-        /// <param name="noOfATBUsage"></param>
-        /// <param name="ATBAmount"></param>
-        /// <returns></returns>
-        public object ValidateRequest_V3(DataSet dsClaim, int noOfATBUsage, decimal ATBAmount, decimal STBAmount, int STBCause, bool setTeeth, int teethCount, int untreatedTeehCount,
-            bool resetHighCost, bool setPlannedTreatmentDate, DateTime plannedTreatmentDate, FKClaimMode claimMode,
-            Form parent, bool showValidatedOkMsg)
-        {
-            ValidateClaimResponse3Type vcr = null;
-            frmSynchronousStatusInfo ssi = new frmSynchronousStatusInfo(1);
-            try
-            {
-                string clinicID = OpusGlobal.Instance().ActiveBusiness.ClinicNo;
-                // The provider ID is the employee's personal number without hyphens. An empty
-                // country code counts as Swedish, and any other code than SE switches to the
-                // employee's org number.
-                string webUserID = OpusGlobal.Instance().ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
-                if (OpusGlobal.Instance().ActiveEmployee.CountryCode != "" && OpusGlobal.Instance().ActiveEmployee.CountryCode != "SE")
-                    webUserID = OpusGlobal.Instance().ActiveEmployee.OrgNo;
-
-                // With no claim row nothing is stamped or sent, no window or message appears, and
-                // vcr is returned as null.
-                if (dsClaim.Tables["SeClaimMessage"].Rows.Count > 0)
-                {
-                    ssi.Show();
-                    Application.DoEvents();
-
-                    // Only the first claim row is stamped with clinic, provider and amounts.
-                    DataRow dr = dsClaim.Tables["SeClaimMessage"].Rows[0];
-                    dr["ClinicID"] = clinicID;
-                    dr["ProviderSocialInsuranceNo"] = webUserID;
-
-                    if (setTeeth)
-                    {
-                        dr["TeethCount"] = teethCount;
-                        dr["UntreatedTeethCount"] = untreatedTeehCount;
-                    }
-
-                    dr["ATBUsageCount"] = noOfATBUsage;
-                    dr["ATBAmount"] = ATBAmount;
-
-                    // STB values are written only when a cause above zero is given. Otherwise the
-                    // values already in the row stay.
-                    if (STBCause > 0)
-                    {
-                        dr["STBAmount"] = STBAmount;
-                        dr["STBCause"] = STBCause;
-                    }
-
-                    dr["HighCostResetFlag"] = resetHighCost;
-
-                    if (dsClaim.Tables["SEClaimMessageTreatments"].Rows.Count > 0)
-                    {
-                        foreach (DataRow dr2 in dsClaim.Tables["SEClaimMessageTreatments"].Rows)
-                        {
-                            // A positive SEClaimMessageTreatmentsID marks a treatment that already
-                            // has an ID, and its row state is left alone.
-                            if (Functions.NotDBNullInt(dr2["SEClaimMessageTreatmentsID"]) <= 0)
-                            {
-                                // SetAdded only works on an Unchanged row, so AcceptChanges comes
-                                // first to reset the state. Any treatment row without a positive
-                                // ID then goes to validation as an insert, whatever its earlier
-                                // state was.
-                                dr2.AcceptChanges();
-                                dr2.SetAdded();
-                            }
-                            if (setPlannedTreatmentDate)
-                            {
-                                dr2["PlannedTreatmentDate"] = plannedTreatmentDate;
-                            }
-                        }
-                    }
-
-                    string orgNo = OpusGlobal.Instance().ActiveBusiness.OrgNo;
-                    // TandenValidateClaimRequest_V3 returns null when no patient is selected, and
-                    // vcr.itemresult below is then read from that null.
-                    vcr = TandenValidateClaimRequest_V3(orgNo, ref dsClaim, claimMode);
-                    ssi.Close();
-
-                    bool successfull = true;
-
-                    // Only an item with status Errors fails the validation. A null itemresult, or
-                    // items with any other status, count as passed.
-                    if (vcr.itemresult != null)
-                    {
-                        for (int i = 0; i < vcr.itemresult.Length; i++)
-                        {
-                            if (vcr.itemresult[i].status == OPUS.DataAccess.Dental.TandenV3.ValidateClaimItemStatusType.Errors)
-                            {
-                                successfull = false;
-                            }
-                        }
-                    }
-
-                    // The approval message depends on showValidatedOkMsg. The failure message is
-                    // always shown.
-                    if (successfull && showValidatedOkMsg)
-                        UserMessage.ShowInformation(parent, "Valideringen är godkänd enligt Försäkringskassans valideringsmotor.\nValideringen hanterar ej undantag i regelverket och vid en efterhandskontroll kan Försäkringskassans beslut revideras.");
-                    else if (!successfull)
-                        UserMessage.ShowInformation(parent, "Valideringen är färdig. Resultatet blev ej godkänt av FK.");
-                }
-                return vcr;
-            }
-            catch (OpusException ex)
-            {
-                ssi.Close();
-                throw ex;
-            }
-            finally
-            {
-                // finally closes the progress window on every exit, including exceptions other
-                // than OpusException, so Close can run twice on one path.
-                if (ssi != null)
-                {
-                    ssi.Close();
-                }
-            }
-
         }
     }
 }

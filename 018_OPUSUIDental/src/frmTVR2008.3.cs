@@ -507,5 +507,171 @@ using OPUS.BusinessLogic.Helpers;
             }
             _validatedTested = true;
         }
+
+        private Boolean ValidateRequest_V2(bool showContinueMessage, bool showValidatedOkMsg)
+        {
+
+            FKErrorResponseCode errorCode = FKErrorResponseCode.Undefined;
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+            this.ttxtFKHighCostAmount.Text = "";
+
+            decimal estimatedClaimAmount = 0;
+            decimal estimatedAmountWithoutATB = 0;
+
+            try
+            {
+                Boolean contin = true;
+                int _ATBUsesCount = 0;
+                decimal SelfDeductableAmount = 0;
+
+                bool withGiventTeethCount = false;
+                int teethCount = 0;
+                int untreatedTeethCount = 0;
+
+                bool resetAccHighCost = false;
+                bool usePlannedTreatmentdate = false;
+                DateTime resetAccHighCostDate = DateTime.Now;
+
+                // Returning here still runs the finally block. In PA mode that means the
+                // missing-response handling and the form refresh still happen.
+                if (!Check14DayRule())
+                    return false;
+
+                if (_claimMode == FKClaimMode.AP)
+                {
+                    _claim.ClaimAmount = _claim.CalculateTotAmount();
+                }
+
+                if (_claimMode == FKClaimMode.PA) // Estimation
+                {
+                    estimatedClaimAmount = CalculateEstimatedAmount(ref estimatedAmountWithoutATB);
+                    _claim.OpusClaimAmountResult = estimatedClaimAmount;
+                    _claim.ClaimAmount = _claim.CalculateTotAmount();
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    // Teeth counts are sent only when one of the boxes is enabled. Both boxes are
+                    // then read, and each must hold an integer.
+                    if (txtTeethCount.Enabled || txtUntreatedTeethCount.Enabled)
+                    {
+                        withGiventTeethCount = true;
+                        teethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+                else
+                    this.txtOpusHighCostAmount.Text = "används ej";
+
+                if (this.chkHighcostResetflag.Checked)
+                    resetAccHighCost = true;
+
+                // For these modes the planned treatment date is sent as the reset date. Otherwise
+                // the DateTime.Now default is sent with usePlannedTreatmentdate false.
+                if (_claimMode == FKClaimMode.DA || _claimMode == FKClaimMode.AP || _claimMode == FKClaimMode.EU || _claimMode == FKClaimMode.TP)      // DA=Resetrapport, AP=Återbetalningsbegäran, EU=Slututredningsrapport, TP=Tilläggsrapport
+                {
+                    usePlannedTreatmentdate = true;
+                    resetAccHighCostDate = this.dtpPlannedTreatmentDate.Value;
+                }
+
+                if (_claimMode == FKClaimMode.PA)      // First sent preassessment only
+                {
+                    // Starts from the active customer and clinic. A claim that was already created
+                    // (CreatedDate set) uses its own stored patient and clinic when present.
+                    // int.Parse throws if ClinicNo is not numeric.
+                    string clipersno = _opusGlb.ActiveCustomer.DisplayedPersonalNo.Replace("-", "");
+                    int cliorgno = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+                    if (_claim.CreatedDate > DateTime.MinValue)
+                    {
+                        if (_claim.PatientID != "")
+                            clipersno = _claim.PatientID;
+
+                        if (_claim.ClinicID != 0)
+                            cliorgno = _claim.ClinicID;
+                    }
+                    _opusGlb.DentalWebService.CountPreviousClaims_V2(cliorgno, clipersno, _claim.CreatedDate, true);
+                }
+
+                // Must run before validation: it replaces _claim.dsTVR, the dataset sent at the
+                // next call.
+                FilterSelectedRows_V2();
+
+                // "Okänt" is shown when the agency has never been checked. Otherwise the label
+                // carries the time of the last check.
+                if (_ph.FkPatientData.LastCheckedDate == null)
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                else
+                {
+                    lblFKHighCostAmount.Text = string.Format("{0} ({1})", "FK", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+
+                _ATBUsesCount = GetATBUsageCount();
+                SelfDeductableAmount = GetATBAmount();
+
+                if (_claim.HasTreatments)
+                {
+                    object obj = _uiTVR2008Dental.ValidateRequest_V2(_claim.dsTVR, _ATBUsesCount, SelfDeductableAmount, withGiventTeethCount,
+                        teethCount, untreatedTeethCount, resetAccHighCost, usePlannedTreatmentdate, resetAccHighCostDate, _claimMode, this, showValidatedOkMsg);
+
+                    // The exact-type check means any other result leaves claimResponse2Type at its
+                    // previous value.
+                    if (obj.GetType() == typeof(OPUS.DataAccess.Dental.TandenV2.ValidateClaimResponse2Type))
+                        claimResponse2Type = (OPUS.DataAccess.Dental.TandenV2.ValidateClaimResponse2Type)obj;
+
+                    if (_claimMode == FKClaimMode.PA)     // First sent preassessment only
+                    {
+
+                        if (claimResponse2Type != null)
+                        {
+                            decimal test1 = decimal.Parse(claimResponse2Type.claimamount.ToString().Replace(".", ","));
+                            decimal test2 = decimal.Parse(estimatedClaimAmount.ToString().Replace(".", ","));
+                        }
+
+                        SetClaimResponseIfNull_V2(estimatedAmountWithoutATB, errorCode);
+                    }
+
+                    // Only a nonzero agency amount replaces ClaimAmountResult. A zero keeps the
+                    // earlier result.
+                    if (claimResponse2Type.claimamount != 0)
+                    {
+                        _claim.ClaimAmountResult = claimResponse2Type.claimamount;
+                    }
+
+                    if (contin)
+                    {
+                        if (_claim.HasClaim && _claim.HasTreatments)
+                        {
+                            // A validated claim with any treatment whose result is "D" (any case)
+                            // makes the method return false.
+                            if (_claim.Validated)
+                                if (_claim.Treatments.Any(t => t.ValidationResult != null && t.ValidationResult.ToUpper() == "D"))
+                                    contin = false;
+                        }
+                    }
+                }
+                else
+                    contin = false;
+
+                return contin;
+            }
+            catch (OpusException oe)
+            {
+                // errorCode is set before finally runs, so SetClaimResponseIfNull_V2 there can
+                // react to the agency error.
+                errorCode = getError(ref oe);
+                HandleError(oe);
+                return false;
+            }
+            finally
+            {
+                // In PA mode this repeats the call made in the try block, so it also covers the
+                // paths that leave early or throw.
+                if (_claimMode == FKClaimMode.PA)     // First sent preassessment only
+                    SetClaimResponseIfNull_V2(estimatedAmountWithoutATB, errorCode);
+
+                SetButtonsAndText();
+                fillFormData(_claim);
+            }
+        }
     }
 }

@@ -566,5 +566,106 @@ namespace OPUS.UI.Dental
                 fillFormData(_claim);
             }
         }
+
+        private void SuperValidateTVR_V6(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V6(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V6(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V6(false, false);
+                        else
+                            SaveValidatedClaimRequest_V6(true, false);
+
+                        SubmitClaim_V6(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        private void SuperValidateTVR_V3(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                // Here the current ATB amount is read through GetATBAmountFromGUI, not
+                // GetATBAmount as in the V2 path. Keep each version path consistent with what its
+                // own save step stored in _claim.ATBAmount.
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V3(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V3(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V3(false, false);
+                        else
+                            SaveValidatedClaimRequest_V3(true, false);
+
+                        SubmitClaim_V3(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
+
+        private void SuperValidateTVR_V2(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            // Nothing is validated, saved or submitted unless Check14DayRule passes; the form then
+            // stays open.
+            if (Check14DayRule())
+            {
+                // A claim that already carries a validation date is submitted without validating
+                // again, but only while the stored ATB amount still equals the current one. Any
+                // change in ATB forces a new validation and save before submitting.
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmount())
+                {
+                    SubmitClaim_V2(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V2(true, false))
+                    {
+                        // An already stored claim that is not tied to a pre-assessment, or is only
+                        // connected to one, is updated in place. Otherwise the full claim record
+                        // is created with comment, journal text and amounts.
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V2(false, false);
+                        else
+                            SaveValidatedClaimRequest_V2(true, false);
+
+                        // Submit follows the save so the request carries the validated, stored
+                        // state. The dialog result is taken from _dialogResult, which the save
+                        // step sets to OK.
+                        SubmitClaim_V2(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
     }
 }
