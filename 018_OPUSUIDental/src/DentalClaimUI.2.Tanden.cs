@@ -389,5 +389,241 @@ namespace OPUS.UI.Dental
             // is read.
             return accept;
         }
+
+        /// <summary>
+        /// Sparar en Begäran då vi redan har ett svar från FK. V4
+        /// </summary>
+        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType)
+        {
+            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V4(dsToValidate, claimResponseType);
+        }
+
+        /// <summary>
+        /// Spara ett validerat svar från TVR för Tandvårdsförsäkringen. V4
+        /// </summary>
+        public DataSet TandenSaveClaimRequest_V4(DataSet dsToValidate, OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type claimResponseType, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, decimal atbAmount, bool preassessment, decimal stbAmount = 0)
+        {
+            // stbAmount is 0 when callers leave it out.
+            return SystemGlobal.Instance().DentalWebService.TandenSaveClaimRequest_V4(dsToValidate, claimResponseType, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment, stbAmount);
+        }
+
+        /// <summary>
+        /// Kallar på metoden för att validera en begäran gentemot Tandvårdsförsäkringen V4
+        /// </summary>
+        public OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type TandenValidateClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate, FKClaimMode claimMode)
+        {
+            if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
+            {
+                PatientHandler patientHnd = null;
+
+                int patientID = 0;
+                // patientID is read only when there is exactly one claim row. With none or several
+                // it stays 0, and 0 is then used as the actor ID.
+                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
+                {
+                    patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
+                }
+
+                // The active customer's handler is reused when the claim belongs to that customer.
+                // Any other patient gets a newly created handler.
+                if (patientID == SystemGlobal.Instance().ActiveCustomer.ActorID)
+                {
+                    patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
+                }
+                else
+                {
+                    patientHnd = new PatientHandler(patientID, false);
+                }
+
+                return SystemGlobal.Instance().DentalWebService.TandenValidateClaimRequest_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo, claimMode);
+            }
+
+            // null means no patient is selected and nothing was validated.
+            // TandenValidateAndSaveClaimRequest_V4 treats it as "do not save".
+            return null;
+
+        }
+
+        /// <summary>
+        /// Kallar på metoden för att skicka en ny begäran gentemot Försäkringskassans Tandvårdsförsäkring V4
+        /// </summary>
+        public DialogResult TandenSubmitAndSaveClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate)
+        {
+
+            DialogResult accept = UserMessage.ShowQuestion(GetTestimonalMessage());
+            if (DialogResult.Yes == accept)
+            {
+
+                PatientHandler patientHnd = null;
+
+                int patientID = 0;
+                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
+                {
+                    patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
+                }
+
+                if (patientID == SystemGlobal.Instance().ActiveCustomer.ActorID)
+                {
+                    patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
+                }
+                else
+                {
+                    patientHnd = new PatientHandler(patientID, false);
+                }
+
+
+                // Index 0 refers to the first claim row of the set.
+                dsToValidate = SystemGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, 0, dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo);
+            }
+            else
+            {
+
+                // On any answer other than Yes nothing is sent and dsToValidate is left unchanged.
+                // The warning tells the user the request is stored but not sent.
+                UserMessage.ShowWarning("\n\n\n\n\n\nObservera att begäran nu är sparad men är INTE skickad till FK!\n\n\n\n\n\n\n\n\n\n");
+            }
+
+
+            return accept;
+        }
+
+        private DataSet SubmitAndSaveClaimRequests_V4(int businessID, string orgNo, DataSet ds, string tableName, string columnNamePatientActorID,
+                                                      string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
+        {
+            string country;
+            string swedishIDNo;
+            string euCertificationNo;
+            string passportNo;
+            int clinicID;
+            DateTime dateToCompare;
+            DataRow row;
+            country = null;
+            swedishIDNo = null;
+            euCertificationNo = null;
+            passportNo = null;
+            clinicID = 0;
+            dateToCompare = DateTime.Now;
+            row = null;
+
+            // Clone copies tables, relations and constraints but no rows.
+            DataSet returnSet = ds.Clone();
+            DataSet resultSet = new DataSet();
+
+            int i = 0;
+
+            // The table names here differ only in case ("SEClaimMessage", "SeClaimMessage").
+            // Lookup by name ignores case as long as no two tables differ only in case.
+            foreach (DataRow rowToSubmit in ds.Tables["SEClaimMessage"].Rows)
+            {
+                // The claim and its treatments are copied into returnSet before any check, so rows
+                // that are not sent still appear in the result.
+                returnSet.Tables["SEClaimMessage"].ImportRow(rowToSubmit);
+
+                // GetChildRows follows the relation named "SEClaimMessageTreatments", so only this
+                // claim's treatments are copied.
+                foreach (DataRow treatmentsRowToImport in rowToSubmit.GetChildRows("SEClaimMessageTreatments"))
+                {
+                    returnSet.Tables["SEClaimMessageTreatments"].ImportRow(treatmentsRowToImport);
+                }
+
+                // A claim whose PatientActor_ID matches no row in the customer table is kept in
+                // the result but never sent, and it gets no row error. The filter is built by
+                // joining the column name with the raw ID value.
+                DataRow[] customerData = ds.Tables[tableName].Select(columnNamePatientActorID + " = " + rowToSubmit["PatientActor_ID"]);
+
+
+                if (customerData.Length != 0)
+                {
+
+
+                    row = customerData[0];
+
+                    country = row[columnNameCountry].ToString();
+                    swedishIDNo = row[columnNameDisplayedPersonalNo].ToString();
+                    euCertificationNo = row[columnNameEuCertificate].ToString();
+                    passportNo = row[columnNamePassportNo].ToString();
+
+                    clinicID = (int)rowToSubmit["ClinicID"];
+                    dateToCompare = (DateTime)rowToSubmit["CreatedDate"];
+
+                    try
+                    {
+                        // A claim is sent only when CountPreviousClaims reports zero for this
+                        // clinic, personal number and the claim's CreatedDate. Otherwise the row
+                        // gets an error telling the user to send the earlier claims first.
+                        if (SystemGlobal.Instance().DentalWebService.CountPreviousClaims(clinicID, swedishIDNo, dateToCompare, true) == 0)
+                        {
+                            returnSet = SystemGlobal.Instance().DentalWebService.TandenSubmitAndSaveClaimRequest_V4(businessID, orgNo, i, returnSet, country, swedishIDNo, euCertificationNo, passportNo);
+                        }
+                        else
+                        {
+                            rowToSubmit.RowError = "Det finns räkningar för denna patient på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan denna rad kan skickas!";
+                        }
+                    }
+                    catch (OpusException error)
+                    {
+                        HandleError(error);
+                        // The error is set on the row of the incoming set, after that row has
+                        // already been imported into returnSet.
+                        rowToSubmit.RowError = error.Message;
+
+                        if (DialogResult.No == UserMessage.ShowQuestion("Vill du fortsätta med listan?"))
+                        {
+                            // Merging before returning keeps the rows handled so far, including
+                            // the one that failed, when the user stops the list.
+                            resultSet.Merge(returnSet);
+                            return resultSet;
+                        }
+                    }
+
+
+
+                }
+                // i counts every source claim row, including rows skipped for missing customer
+                // data or for earlier unsent claims. Each pass imports exactly one claim row into
+                // returnSet, so i points at the row just imported as long as the set returned by
+                // the web service keeps all earlier rows.
+                i++;
+                // The first Merge copies the schema into the empty resultSet. Where the tables
+                // have a primary key, later merges update rows that are already there instead of
+                // adding them again.
+                resultSet.Merge(returnSet);
+            }
+
+            return resultSet;
+        }
+
+        /// <summary>
+        /// Validerar OCH sparar en Begäran. V4
+        /// </summary>
+        public DataSet TandenValidateAndSaveClaimRequest_V4(string organizationNumber, DataSet dsToValidate, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
+        {
+            OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type response = TandenValidateClaimRequest_V4(organizationNumber, ref dsToValidate, claimMode);
+
+            // On null nothing is saved and the input set is returned as it came in. stbAmount is
+            // not passed, so its default of 0 applies.
+            if (response != null)
+            {
+                return TandenSaveClaimRequest_V4(dsToValidate, response, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, atbAmount, preassessment);
+            }
+            return dsToValidate;
+
+        }
+
+        /// <summary>
+        /// Anropar metoden för att skicka en ny lista med begäran gentemot Försäkringskassan TVR, V4
+        /// </summary>
+        public DataSet TandenSubmitAndSaveClaimRequests_V4(string organizationNumber, ref DataSet dsToValidate, string tableName, string columnNamePatientActorID,
+                                                           string columnNameCountry, string columnNameDisplayedPersonalNo, string columnNameEuCertificate, string columnNamePassportNo)
+        {
+            // Nothing is sent unless the user answers Yes. A null result tells the caller the list
+            // was not submitted.
+            if (DialogResult.Yes == UserMessage.ShowQuestion(GetTestimonalMessage()))
+            {
+                return SubmitAndSaveClaimRequests_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, dsToValidate, tableName, columnNamePatientActorID, columnNameCountry, columnNameDisplayedPersonalNo, columnNameEuCertificate, columnNamePassportNo);
+            }
+
+            return null;
+        }
     }
 }

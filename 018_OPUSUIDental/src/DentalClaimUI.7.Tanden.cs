@@ -424,5 +424,105 @@ namespace OPUS.UI.Dental
                 throw ex;
             }
         }
+
+        /// <summary>
+        /// Same steps and rules as ValidateRequest_V3, but with TandenV4 types and
+        /// TandenValidateClaimRequest_V4. Only an item status of TandenV4 Errors fails.
+        /// </summary>
+        public object ValidateRequest_V4(DataSet dsClaim, int noOfATBUsage, decimal ATBAmount, decimal STBAmount, int STBCause, bool setTeeth, int teethCount, int untreatedTeehCount,
+            bool resetHighCost, bool setPlannedTreatmentDate, DateTime plannedTreatmentDate, FKClaimMode claimMode,
+            Form parent, bool showValidatedOkMsg)
+        {
+            ValidateClaimResponse4Type vcr = null;
+            frmSynchronousStatusInfo ssi = new frmSynchronousStatusInfo(1);
+            try
+            {
+                string clinicID = OpusGlobal.Instance().ActiveBusiness.ClinicNo;
+                string webUserID = OpusGlobal.Instance().ActiveEmployee.DisplayedPersonalNo.Replace("-", "");
+                if (OpusGlobal.Instance().ActiveEmployee.CountryCode != "" && OpusGlobal.Instance().ActiveEmployee.CountryCode != "SE")
+                    webUserID = OpusGlobal.Instance().ActiveEmployee.OrgNo;
+
+                if (dsClaim.Tables["SeClaimMessage"].Rows.Count > 0)
+                {
+                    ssi.Show();
+                    Application.DoEvents();
+
+                    DataRow dr = dsClaim.Tables["SeClaimMessage"].Rows[0];
+                    dr["ClinicID"] = clinicID;
+                    dr["ProviderSocialInsuranceNo"] = webUserID;
+
+                    if (setTeeth)
+                    {
+                        dr["TeethCount"] = teethCount;
+                        dr["UntreatedTeethCount"] = untreatedTeehCount;
+                    }
+
+                    dr["ATBUsageCount"] = noOfATBUsage;
+                    dr["ATBAmount"] = ATBAmount;
+
+                    if (STBCause > 0)
+                    {
+                        dr["STBAmount"] = STBAmount;
+                        dr["STBCause"] = STBCause;
+                    }
+
+                    dr["HighCostResetFlag"] = resetHighCost;
+
+                    if (dsClaim.Tables["SEClaimMessageTreatments"].Rows.Count > 0)
+                    {
+                        foreach (DataRow dr2 in dsClaim.Tables["SEClaimMessageTreatments"].Rows)
+                        {
+                            // As in V3, a treatment row without a positive ID is reset to
+                            // Unchanged so that SetAdded can mark it as an insert.
+                            if (Functions.NotDBNullInt(dr2["SEClaimMessageTreatmentsID"]) <= 0)
+                            {
+                                dr2.AcceptChanges();
+                                dr2.SetAdded();
+                            }
+                            if (setPlannedTreatmentDate)
+                            {
+                                dr2["PlannedTreatmentDate"] = plannedTreatmentDate;
+                            }
+                        }
+                    }
+
+                    string orgNo = OpusGlobal.Instance().ActiveBusiness.OrgNo;
+                    vcr = TandenValidateClaimRequest_V4(orgNo, ref dsClaim, claimMode);
+                    ssi.Close();
+
+                    bool successfull = true;
+
+                    if (vcr.itemresult != null)
+                    {
+                        for (int i = 0; i < vcr.itemresult.Length; i++)
+                        {
+                            if (vcr.itemresult[i].status == OPUS.DataAccess.Dental.TandenV4.ValidateClaimItemStatusType.D)
+                            {
+                                successfull = false;
+                            }
+                        }
+                    }
+
+                    if (successfull && showValidatedOkMsg)
+                        UserMessage.ShowInformation(parent, "Valideringen är godkänd enligt Försäkringskassans valideringsmotor.\nValideringen hanterar ej undantag i regelverket och vid en efterhandskontroll kan Försäkringskassans beslut revideras.");
+                    else if (!successfull)
+                        UserMessage.ShowInformation(parent, "Valideringen är färdig. Resultatet blev ej godkänt av FK.");
+                }
+                return vcr;
+            }
+            catch (OpusException ex)
+            {
+                ssi.Close();
+                throw ex;
+            }
+            finally
+            {
+                if (ssi != null)
+                {
+                    ssi.Close();
+                }
+            }
+
+        }
     }
 }

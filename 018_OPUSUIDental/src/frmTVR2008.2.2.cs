@@ -353,5 +353,66 @@ namespace OPUS.UI.Dental
             _dialogResult = DialogResult.OK;
 
         }
+
+        /// <summary>
+        /// Version 4 of the claim submission; the steps and stop conditions are the same as version
+        /// 2, with V4 service calls and claimResponse4Type.
+        /// </summary>
+        private void SubmitClaim_V4(ref frmSynchronousStatusInfo frm)
+        {
+            DialogResult dlgReturn = DialogResult.Cancel;
+            if (!_claim.HasClaim)
+                return;
+
+            if (!Check14DayRule()) return;
+
+            string personalNo = _opusGlb.ActiveCustomer.DisplayedPersonalNo;
+            int clinicId = int.Parse(_opusGlb.ActiveBusiness.ClinicNo);
+            DateTime fromDate = DateTime.Now;
+
+            if (_claim.CreatedDate > DateTime.MinValue)
+            {
+                fromDate = _claim.CreatedDate;
+                if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
+                    personalNo = _claim.FirstClaimRow["PatientID"].ToString();
+                if (_claim.ClinicID > 0)
+                    clinicId = _claim.ClinicID;
+            }
+
+            if (_opusGlb.DentalWebService.CountPreviousClaims_V4(clinicId, personalNo, fromDate, true) > 0)
+            {
+                UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan.\nDu måste skicka in dessa räkningar innan du kan fortsätta!");
+                return;
+            }
+
+            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+            if ((_claim.SeClaimMessageID <= 0))
+            {
+                _claim.SetAdded(true, false, true, true);
+                if (claimResponse4Type == null)
+                {
+                    decimal tmp = default(decimal);
+                    claimResponse4Type = GetEmptyResponseType_V4(CalculateEstimatedAmount(ref tmp));
+                }
+                SaveValidatedClaimRequest_V4(true, false);
+            }
+            if (_claim.SeClaimMessageID > 0)
+            {
+                frm.Show();
+                string orgNo = _opusGlb.ActiveBusiness.OrgNo;
+                DataSet resultSet = _claim.dsTVR;
+                dlgReturn = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V4(orgNo, ref resultSet);
+                _claim.dsTVR = resultSet;
+                frm.Close();
+            }
+            if (dlgReturn == DialogResult.Yes)
+            {
+                UserMessage.ShowInformation(this, "Ersättningsbegäran är skickad till FK");
+                _opusGlb.AuditAddRecord(null, new OpusAuditEventArgs(_opusGlb.ActiveEmployee.ActorID, _opusGlb.ActiveBusiness.ActorID, _opusGlb.ActiveCustomer.ActorID, AuditTable.FunctionCall, 0, 0, AuditType.Unspecified, AuditEvent.OpusPrint_TVR_PatienID, AuditSeverity.Normal, "Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), false));
+            }
+            SetButtonsAndText();
+            _dialogResult = DialogResult.OK;
+
+        }
     }
 }

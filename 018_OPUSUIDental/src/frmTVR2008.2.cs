@@ -527,5 +527,167 @@ namespace OPUS.UI.Dental
                 fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
             }
         }
+
+        /// <summary>
+        /// Same steps as ValidateRequest_V3, against version 4. The response is stored in
+        /// claimResponse4Type.
+        /// </summary>
+        private Boolean ValidateRequest_V4(Boolean showContinueMessage, Boolean showValidatedOkMsg)
+        {
+            claimResponse4Type = null;
+            FKErrorResponseCode errorResponseCode = FKErrorResponseCode.fkUnknown;
+
+            this.txtOpusHighCostAmount.Text = "";
+            this.grpHighCostAmount.Visible = true;
+
+            this.ttxtFKHighCostAmount.Text = "";
+
+            decimal opusEstClaimAmount = 0;
+            decimal totSelectedAmount = 0;
+            try
+            {
+                Boolean claimValidated = true;
+                Int32 atbUsageCount = 0;
+                Decimal atbAmount = 0;
+                Decimal stbAmount = 0;
+                Int32 stbCause = 0;
+                Boolean IsEsbFlagUsed = false;
+                int totalTeethCount=0;
+                int untreatedTeethCount=0;
+                Boolean IsHighcostResetflag = false;
+                Boolean IsPlannedTreatmentDate = false;
+                DateTime dPlannedTreatmentDate= DateTime.Now;
+
+                // Kontrollerar om samtliga behandlingar passerar FK:s regler för tidigast debitering
+                if (!Check14DayRule())
+                    return false;
+
+                if (_claimMode == FKClaimMode.Correction)
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                if (_claimMode == FKClaimMode.New)
+                {
+                    // Uppdaterar ClaimAmount för egen beräknat belopp
+                    opusEstClaimAmount = this.CalculateEstimatedAmount(ref totSelectedAmount);
+                    _claim.OpusClaimAmountResult = opusEstClaimAmount;
+
+                    _claim.ClaimAmount = _claim.CalculateTotAmount(); // Uppdaterar ClaimAmount om dubbelklickat frÃ¥n fliken Korrigering
+
+                    _claim.LastTreatmentDate = _claim.GetLastTreatmentdate();
+
+                    if (this.txtTeethCount.Enabled || this.txtUntreatedTeethCount.Enabled)
+                    {
+                        IsEsbFlagUsed = true;
+                        // Both fields are parsed if either one is enabled. Empty or non-numeric
+                        // text throws a FormatException that the catch does not handle.
+                        totalTeethCount = Convert.ToInt32(txtTeethCount.Text);
+                        untreatedTeethCount = Convert.ToInt32(txtUntreatedTeethCount.Text);
+                    }
+                }
+
+                if (this.chkHighcostResetflag.Checked)
+                {
+                    IsHighcostResetflag = true;
+                }
+
+                if (_claimMode == FKClaimMode.Plan || 
+                    _claimMode == FKClaimMode.PlanSend || 
+                    _claimMode == FKClaimMode.Correction || 
+                    _claimMode == FKClaimMode.CorrectionSend)
+                {
+                    IsPlannedTreatmentDate = true;
+                    dPlannedTreatmentDate = this.dtpPlannedTreatmentDate.Value;
+                }
+                else
+                {
+                    this.txtOpusHighCostAmount.Text = "används ej";
+                }
+                
+                FilterSelectedRows_V2();
+
+                // Uppdatera kostnden för FK
+                if (!_ph.FkPatientData.LastCheckedDate.HasValue)
+                {
+                    this.ttxtFKHighCostAmount.Text = "Okänt";
+                }
+                else
+                {
+                    this.lblFKHighCostAmount.Text = string.Format("FK ({0})", _ph.FkPatientData.LastCheckedDate.Value.ToString("yyMMdd HH:mm"));
+                    this.ttxtFKHighCostAmount.Text = _ph.FkPatientData.HighCostAmount.ToString("n");
+                }
+
+                // Hämta uppgifter
+                atbUsageCount = GetATBUsageCount();
+                atbAmount = GetATBAmount();
+                stbAmount = GetSTBAmount();
+                stbCause = GetSTBCause();
+
+                // Validera td-rader
+                if (this._claim.HasTreatments)
+                {
+                    Object dResponse = this._uiTVR2008Dental.ValidateRequest_V4(this._claim.dsTVR, atbUsageCount, atbAmount, stbAmount, stbCause, IsEsbFlagUsed, Convert.ToInt32(totalTeethCount), Convert.ToInt32(untreatedTeethCount), IsHighcostResetflag, IsPlannedTreatmentDate, dPlannedTreatmentDate, this._claimMode, this, showValidatedOkMsg);
+
+                    // This compares the exact type. A derived type or any other object leaves
+                    // claimResponse4Type null.
+                    if (dResponse.GetType() == typeof(OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type))
+                    {
+                        claimResponse4Type = (OPUS.DataAccess.Dental.TandenV4.ValidateClaimResponse4Type)dResponse;
+                    }
+
+                    if (_claimMode == FKClaimMode.New)
+                    {
+                        if (claimResponse4Type != null)
+                        {
+                            decimal fkAmount = decimal.Parse(claimResponse4Type.claimamount.ToString().Replace(".", ","));
+                            decimal opusAmount = decimal.Parse(opusEstClaimAmount.ToString().Replace(".", ","));
+                        }
+                        SetClaimResponseIfNull_V4(totSelectedAmount, errorResponseCode);
+                    }
+
+                    // If the service returns an amount of zero, the earlier ClaimAmountResult is
+                    // kept.
+                    if (claimResponse4Type.claimamount != 0)
+                    {
+                        _claim.ClaimAmountResult = claimResponse4Type.claimamount;
+                    }
+
+                    // Kolla så status inte är underkänd
+                    if (claimValidated)
+                    {
+                        // As in V3, a claim that is not validated skips the "D" check and stays
+                        // approved.
+                        if (_claim.HasClaim && _claim.HasTreatments && _claim.Validated)
+                        {
+                            if (_claim.Treatments.Any(t => (t.ValidationResult != null && t.ValidationResult.ToUpper() == "D")))
+                                claimValidated = false;
+                        }
+                    }
+                }
+                else
+                {
+                    claimValidated = false;
+                }
+
+                return claimValidated;
+            }
+            catch (OpusException opusException)
+            {
+                errorResponseCode = getError(ref opusException);
+                base.HandleError(opusException);
+                return false;
+            }
+            finally
+            {
+                // Runs on every exit in New mode, with the error code from the catch if an
+                // OpusException was caught.
+                if (_claimMode == FKClaimMode.New)
+                {
+                    SetClaimResponseIfNull_V4(totSelectedAmount, errorResponseCode);
+                }
+
+                SetButtonsAndText();
+                fillFormData(_claim); // Uppdatera textfält med bl.a. felmeddelanden som returnerats av FK efter valideringen är klar
+            }
+        }
     }
 }

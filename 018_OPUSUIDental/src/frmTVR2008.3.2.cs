@@ -495,5 +495,64 @@ namespace OPUS.UI.Dental
 					fillFormData(_claim);
 			}
 		}
+
+		/// <summary>
+		/// Version-4 save. Same steps as V3, using claimResponse4Type.
+		/// </summary>
+		private void SaveValidatedClaimRequest_V4(bool createClaimRecord, bool showSaveMsg) 
+		{
+			if (_claim.HasClaim) 
+			{
+				if (_claim.RequestID == System.Guid.Empty)
+					_claim.RequestID = System.Guid.NewGuid();
+				_claim.ATBUsageCount = this.GetATBUsageCount();
+				_claim.ATBUsageCountVersion = this.GetATBUsageCountVersion();
+				_claim.ATBAmount = this.GetATBAmount();
+				_claim.STBAmount = this.GetSTBAmount();
+				_claim.STBCause = this.GetSTBCause();
+
+				if (createClaimRecord) 
+				{
+					int userID = 0;
+					decimal atbAmount = GetATBAmount();
+					decimal stbAmount = GetSTBAmount();
+
+					string treatmentDate = _claim.Treatments.First<SEClaimMessageTreatment>().TreatmentDate.ToShortDateString();
+
+					string description = "Ersättningsbegäran för behandling utförd " + treatmentDate;
+					if (atbAmount != 0) description += ", ATB: " + atbAmount.ToString() + " kr";
+					if (stbAmount != 0) description += ", STB: " + stbAmount.ToString() + " kr";
+					string details = "Ersättningsbegäran från patient " + _opusGlb.ActiveCustomer.DisplayedName + ", pat.nr. " + _opusGlb.ActiveCustomer.CustomerNumber.ToString() + " för behandling utförd " + treatmentDate;
+
+					DataSet dsCustomer = _opusGlb.MainWebService.GetCustomerByCustomerNo(-32000);//Patientens sekretessmarkerade nr.
+
+					if (dsCustomer.Tables["Customer"].Rows.Count != 0) 
+						userID = dsCustomer.FirstRowOrDefault<int>("Customer", "ActorID");
+
+					if (_claim.PreAssessmentClaimStatus != PreAssessmentClaimStatusType.NoValue)
+						_claim.PreAssessmentClaimStatus = PreAssessmentClaimStatusType.Cancelled;
+
+					_claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR, claimResponse4Type, _opusGlb.ActiveEmployee.ELID, _opusGlb.ActiveBusiness.BLID, _opusGlb.ActiveCustomer.ActorID, userID, description, details, _opusGlb.ActiveUser.UserID, claimResponse4Type.claimamount,atbAmount,false,stbAmount);
+					this._dialogResult = DialogResult.OK;
+				} 
+				else 
+				{
+					_claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR, claimResponse4Type);
+					this._dialogResult = DialogResult.OK;
+				}
+				// Notify user
+				if (showSaveMsg) 
+				{
+					if (_claim.SeClaimMessageID > 0)
+						UserMessage.ShowInformation(this, "Ersättningsbegäran är sparad");
+					else
+						UserMessage.ShowWarning("Ersättningsbegäran sparades ej");
+				}
+
+				this.SetButtonsAndText();
+				if (_claim.HasClaim)
+					fillFormData(_claim);
+			}
+		}
 	}
 }

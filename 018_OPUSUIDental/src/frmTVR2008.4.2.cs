@@ -667,5 +667,81 @@ namespace OPUS.UI.Dental
                 }
             }
         }
+
+        private void SaveValidatedPreassessmentRequest_V4()
+        {
+            if (_claim.HasClaim)
+            {
+                _claim.PreAssessmentClaimStatus = OPUS.Main.PreAssessmentClaimStatusType.Sent;
+                _claim.PreAssessmentReason = txtPreAssessmentReason.Text;
+
+                if (claimResponse4Type == null)
+                {
+                    FilterSelectedRows_V2();
+                    claimResponse4Type = GetEmptyResponseType_V4(0);
+
+                    _claim.SaveDataAsUnvalidated(
+                        int.Parse(_opusGlb.ActiveBusiness.ClinicNo),
+                        _opusGlb.ActiveEmployee.DisplayedPersonalNo.Replace("-", ""),
+                        GetPatientPersonalNo(_claim.PatientActor_ID).Replace("-", ""));
+                }
+
+                if (_claim.SeClaimMessageID <= 0)
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR,
+                        claimResponse4Type,
+                        _opusGlb.ActiveEmployee.ELID,
+                        _opusGlb.ActiveBusiness.BLID,
+                        _opusGlb.ActiveCustomer.ActorID,
+                        0,
+                        "Förhandsprövning",
+                        "",
+                        _opusGlb.ActiveUser.UserID,
+                        claimResponse4Type.claimamount,
+                        GetATBAmount(),
+                        true,
+                        GetSTBAmount());
+                }
+                else
+                {
+                    _claim.dsTVR = _uiTVR2008Dental.TandenSaveClaimRequest_V4(_claim.dsTVR, claimResponse4Type);
+                }
+
+                _dialogResult = DialogResult.OK;
+                UI.General.UserMessage.ShowInformation(this, "Förhandsprövningen är sparad");
+                SetButtonsAndText();
+
+                fillFormData(_claim);
+            }
+        }
+
+        private void SuperValidateTVR_V4(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V4(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V4(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V4(false, false);
+                        else
+                            SaveValidatedClaimRequest_V4(true, false);
+
+                        SubmitClaim_V4(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
     }
 }

@@ -175,5 +175,18 @@ namespace OPUS.UI.Dental
             _ph.FkPatientData.ATB2Reserved = chkATB2.Checked;
         }
 
+
+        private void SaveValidatedClaimRequest(bool createClaimRecord, bool showSaveMsg)
+        {
+            switch (_opusGlb.App.FKServiceVersion)
+            {
+                case FKServiceVersion.VersionFKInterface2ab_1: SaveValidatedClaimRequest_V2(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2ab_2: SaveValidatedClaimRequest_V3(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_1: SaveValidatedClaimRequest_V4(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_2: SaveValidatedClaimRequest_V5(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_3: SaveValidatedClaimRequest_V6(createClaimRecord, showSaveMsg); break;
+                case FKServiceVersion.VersionFKInterface2b_5: SaveValidatedClaimRequest_V7(createClaimRecord, showSaveMsg); break;
+            }
+        }
     }
 }

@@ -706,5 +706,45 @@ namespace OPUS.UI.Dental
                 this.HandleError(ex);
             }
         }
+
+        private void SaveValidatedPreassessmentRequest()
+        {
+            // Dispatches on FK service version. A version not listed here does nothing.
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_03)
+            {
+                this.SaveValidatedPreassessmentRequest_V2();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2008_09)
+            {
+                this.SaveValidatedPreassessmentRequest_V3();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2010_03)
+            {
+                this.SaveValidatedPreassessmentRequest_V4();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2012_10)
+            {
+                this.SaveValidatedPreassessmentRequest_V5();
+                return;
+            }
+            if (this._opusGlb.App.FKServiceVersion == FKServiceVersion.V2014_02)
+            {
+                this.SaveValidatedPreassessmentRequest_V6();
+                return;
+            }
+            if (_opusGlb.App.FKServiceVersion == FKServiceVersion.V2018_04)
+            {
+                SaveValidatedPreassessmentRequest_V7();
+                return;
+            }
+            if (_opusGlb.App.FKServiceVersion == FKServiceVersion.V2023_01)
+            {
+                SaveValidatedPreassessmentRequest_V8();
+                return;
+            }
+        }
     }
 }
