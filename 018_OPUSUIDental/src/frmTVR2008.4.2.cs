@@ -743,5 +743,34 @@ namespace OPUS.UI.Dental
                 }
             }
         }
+
+        private void SuperValidateTVR_V7(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V7(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V7(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V7(false, false);
+                        else
+                            SaveValidatedClaimRequest_V7(true, false);
+
+                        SubmitClaim_V7(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
     }
 }

@@ -960,5 +960,29 @@ namespace OPUS.WebService
 				return facade.TandenGetMessage_V6(_personalIdentityNumber, businessID, organizationNo, clinicID, requestID);
 			}
 		}
+
+		/// <summary>
+		/// dsToValidate is passed by ref, so the facade may replace the caller's DataSet reference
+		/// as well as edit its contents.
+		/// </summary>
+		public OPUS.DataAccess.Dental.TandenV7.ValidateClaimResponse5Type TandenValidateClaimRequest_V7(
+			int businessID,
+			string organizationNumber, 
+			ref DataSet dsToValidate, 
+			string country,
+			string displayedPersonalNo,
+			string euCertificate,
+			string passportNo,
+			FKClaimMode claimMode)
+		{
+			using (OPUS.Server.Facade.Dental facade = new OPUS.Server.Facade.Dental())
+			{
+				facade.LoginInfo = LoginInfo;
+
+				string _personalIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+
+				return facade.TandenValidateClaimRequest_V7(_personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, claimMode);
+			}
+		}
 	}
 }

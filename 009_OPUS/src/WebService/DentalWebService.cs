@@ -723,5 +723,19 @@ namespace OPUS.WebService
 
             return dental.TandenGetSubmitClaimResponse_V7(businessID);
         }
+
+        /// <summary>
+        /// Validation and save happen in one facade call; the person identity number of the active
+        /// user is added in front of the caller's arguments.
+        /// </summary>
+        public DataSet TandenValidateAndSaveClaimRequest_V7(int businessID, string organizationNumber, DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, int employeeLicenseID, int businessLicenseID, int customerID, int customerTVRID, string recordTextPatient, string recordTextTVR, int userID, decimal claimAmount, FKClaimMode claimMode, decimal atbAmount, bool preassessment)
+        {
+            Dental dental = new Dental();
+            dental.LoginInfo = LoginInfo;
+
+            string personIdentityNumber = _opusGlb.ActiveUser.PersonalIdentityNumber;
+
+            return dental.TandenValidateAndSaveClaimRequest_V7(personIdentityNumber, businessID, organizationNumber, dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, employeeLicenseID, businessLicenseID, customerID, customerTVRID, recordTextPatient, recordTextTVR, userID, claimAmount, claimMode, atbAmount, preassessment);
+        }
     }
 }

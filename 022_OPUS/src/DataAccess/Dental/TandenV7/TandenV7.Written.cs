@@ -598,6 +598,59 @@ namespace OPUS.DataAccess.Dental.TandenV7 {
             }
         }
 
+
+        private ValidateClaimResponse5TypeCommentary[] commentaryField;
+
+        // read by 022's TandenValidateClaimRequest_V7 (TandenFacade.Waits.cs): each FK commentary with its int id, code and text
+        [System.Xml.Serialization.XmlElementAttribute("commentary")]
+        public ValidateClaimResponse5TypeCommentary[] commentary {
+            get {
+                return this.commentaryField;
+            }
+            set {
+                this.commentaryField = value;
+            }
+        }
+
+    }
+
+    // written from the same caller: the commentary it reads (id as an int, code, text)
+    [System.SerializableAttribute()]
+    [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://fk.se/SHS/xsd/tanden")]
+    public partial class ValidateClaimResponse5TypeCommentary {
+        private int idField;
+
+        private string codeField;
+
+        private string commentaryField;
+
+        [System.Xml.Serialization.XmlAttributeAttribute()]
+        public int id {
+            get {
+                return this.idField;
+            }
+            set {
+                this.idField = value;
+            }
+        }
+
+        public string code {
+            get {
+                return this.codeField;
+            }
+            set {
+                this.codeField = value;
+            }
+        }
+
+        public string commentary {
+            get {
+                return this.commentaryField;
+            }
+            set {
+                this.commentaryField = value;
+            }
+        }
     }
     [System.SerializableAttribute()]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
