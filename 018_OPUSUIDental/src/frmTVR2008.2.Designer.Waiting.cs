@@ -16,8 +16,6 @@ namespace OPUS.UI.Dental
             this.btnAttachment.Click += new System.EventHandler(this.btnAttachment_Click);
             // frmTVR2008.2.Designer.cs line 936
             this.cmdSuperValidateTVR.Click += new System.EventHandler(this.cmdSuperValidateTVR_Click);
-            // frmTVR2008.2.Designer.cs line 949
-            this.btnSubmitClaim.Click += new System.EventHandler(this.btnSubmitClaim_Click);
             // frmTVR2008.2.Designer.cs line 962
             this.btnValidateRequest.Click += new System.EventHandler(this.btnValidateRequest_Click);
             // frmTVR2008.2.Designer.cs line 976

@@ -941,6 +941,7 @@ namespace OPUS.UI.Dental {
             this.btnSubmitClaim.TabIndex = 29;
             this.btnSubmitClaim.Text = "Skicka ";
             this.btnSubmitClaim.UseVisualStyleBackColor = false;
+            this.btnSubmitClaim.Click += new System.EventHandler(this.btnSubmitClaim_Click);
             // 
             // btnValidateRequest
             // 

@@ -772,5 +772,34 @@ namespace OPUS.UI.Dental
                 }
             }
         }
+
+        private void SuperValidateTVR_V8(ref General.frmSynchronousStatusInfo frmStatus)
+        {
+            if (Check14DayRule())
+            {
+                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
+                {
+                    SubmitClaim_V8(ref frmStatus);
+                    DialogResult = _dialogResult;
+                    Close();
+                }
+                else
+                {
+                    if (ValidateRequest_V8(true, false))
+                    {
+                        if (_claim.SeClaimMessageID > 0 &&
+                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
+                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
+                            SaveValidatedClaimRequest_V8(false, false);
+                        else
+                            SaveValidatedClaimRequest_V8(true, false);
+
+                        SubmitClaim_V8(ref frmStatus);
+                        DialogResult = _dialogResult;
+                        Close();
+                    }
+                }
+            }
+        }
     }
 }

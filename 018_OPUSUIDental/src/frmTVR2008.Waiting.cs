@@ -321,85 +321,6 @@ namespace OPUS.UI.Dental
             }
         }
 
-        // from frmTVR2008.3.2.cs: CS1061 'UISeTVR2008' does not contain a definition for 'TandenSubmitAndSaveClaimRequest_V8' and n
-		/// <summary>
-		/// Same flow as SubmitClaim_V6, using the version-8 count, response, save and submit calls.
-		/// </summary>
-		private void SubmitClaim_V8(ref frmSynchronousStatusInfo frm)
-		{
-			string msg;
-			DialogResult answer = DialogResult.Cancel;
-
-			if (!_claim.HasClaim) return;
-			if (!Check14DayRule()) return;
-
-			string ClaimPersNo = ((OPUS.Data.Main.MainActor) _opusGlb.ActiveCustomer).DisplayedPersonalNo;
-			int clinicID = int.Parse(((OPUS.Data.Main.BusinessBase)_opusGlb.ActiveBusiness).ClinicNo);
-            DateTime claimDate = DateTime.Now;
-			if (_claim.CreatedDate > DateTime.MinValue)
-			{
-				claimDate = _claim.CreatedDate;
-				if (Functions.NotDBNullString(_claim.FirstClaimRow["PatientID"]) != "")
-					ClaimPersNo = _claim.FirstClaimRow["PatientID"].ToString();
-				if (_claim.ClinicID > 0) clinicID = _claim.ClinicID;
-			}
-			if (_opusGlb.DentalWebService.CountPreviousClaims_V8(clinicID,ClaimPersNo, claimDate,true) > 0)
-			{// Nu måste man tom skriva ut sin egen tidigare
-				UserMessage.ShowWarning("Det finns räkningar på tidigare datum som inte är inskickade till Försäkringskassan." + "\n" + "Du måste skicka in dessa räkningar innan du kan fortsätta!");
-				return;
-			}
-            _claim.LastTreatmentDate = _claim.GetLastTreatmentdate(); 
-            // Make sure that we have at least synced the claim before submitting
-			if (_claim.SeClaimMessageID <= 0)
-			{
-				_claim.SetAdded(true,false,true,true);
-				// The version-8 save reads claimResponse6Type_V8, so it must not be null here.
-				if (claimResponse6Type_V8 == null)
-				{
-                    decimal atb;
-                    atb = 0.0M;
-                    claimResponse6Type_V8 = GetEmptyResponseType_V8(CalculateEstimatedAmount(ref atb));
-				}
-				SaveValidatedClaimRequest_V8(true, false);
-			}
-			// Apply Claim if record saved
-			if (_claim.SeClaimMessageID > 0)
-			{
-				frm.Show();
-				string orgNo = ((OPUS.Data.Main.MainActor)_opusGlb.ActiveBusiness).OrgNo;
-				DataSet dsTVR = _claim.dsTVR;
-				answer = _uiTVR2008Dental.TandenSubmitAndSaveClaimRequest_V8(orgNo, ref dsTVR);
-				_claim.dsTVR = dsTVR;
-				frm.Close();
-			}
-
-			// Notify user about results
-			if (answer == DialogResult.Yes) 
-			{
-				msg = "Ersättningsbegäran är skickad till FK";
-				OPUS.UI.General.UserMessage.ShowInformation(this, msg);
-
-				// Register the type of receipt being printed to the Audit Journal
-				OPUS.Global.OpusAuditEventArgs opusAudit = new OPUS.Global.OpusAuditEventArgs(
-					_opusGlb.ActiveEmployee.ActorID, 
-					_opusGlb.ActiveBusiness.ActorID, 
-					_opusGlb.ActiveCustomer.ActorID, 
-					AuditTable.Dental, 
-					0, 
-					0, 
-					AuditType.Print, 
-					AuditEvent.PrintClaim, 
-					AuditSeverity.Notice, 
-					"Print TVR PatientID " + _opusGlb.ActiveCustomer.ActorID.ToString(), 
-					false);
-				
-				_opusGlb.AuditAddRecord(null, opusAudit);
-			}
-
-			SetButtonsAndText();
-			_dialogResult = DialogResult.OK;
-		}
-
         // from frmTVR2008.5.2.cs: CS0103 The name 'RefreshFKFileStatusInfo' does not exist in the current context
         private void OpenFKFileManagement(bool readOnly, Permission permission)
         {
@@ -447,36 +368,6 @@ namespace OPUS.UI.Dental
                 MessageBroker.Instance().PostMessage(this, openFileManagementArguments);
 
                 RefreshFKFileStatusInfo(_claim.SeClaimMessageID);
-            }
-        }
-
-        // from frmTVR2008.4.2.cs: CS0103 The name 'SubmitClaim_V8' does not exist in the current context
-        private void SuperValidateTVR_V8(ref General.frmSynchronousStatusInfo frmStatus)
-        {
-            if (Check14DayRule())
-            {
-                if (_claim.ValidatedDate > DateTime.MinValue && _claim.ATBAmount == GetATBAmountFromGUI())
-                {
-                    SubmitClaim_V8(ref frmStatus);
-                    DialogResult = _dialogResult;
-                    Close();
-                }
-                else
-                {
-                    if (ValidateRequest_V8(true, false))
-                    {
-                        if (_claim.SeClaimMessageID > 0 &&
-                            (_claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.None
-                            || _claim.PreAssessmentClaimStatus == OPUS.Main.PreAssessmentClaimStatusType.Connected))
-                            SaveValidatedClaimRequest_V8(false, false);
-                        else
-                            SaveValidatedClaimRequest_V8(true, false);
-
-                        SubmitClaim_V8(ref frmStatus);
-                        DialogResult = _dialogResult;
-                        Close();
-                    }
-                }
             }
         }
 
@@ -709,30 +600,6 @@ namespace OPUS.UI.Dental
                 case FKServiceVersion.VersionFKInterface2b_8: return ValidateRequest_V8(showContinueMessage, showValidatedOkMsg);
             }
             return false;
-        }
-
-        // from frmTVR2008.Written.cs: written; SubmitClaim_V2..V8 wait (SaveValidatedClaimRequest_V3, UISeTVR2008.TandenSubmitAndSaveClaimRequest_V4/_V8)
-        private void btnSubmitClaim_Click(object sender, EventArgs e)
-        {
-            frmSynchronousStatusInfo frm = new frmSynchronousStatusInfo(1);
-            try
-            {
-                switch (_opusGlb.App.FKServiceVersion)
-                {
-                    case FKServiceVersion.VersionFKInterface2ab_1: SubmitClaim_V2(ref frm); break;
-                    case FKServiceVersion.VersionFKInterface2ab_2: SubmitClaim_V3(ref frm); break;
-                    case FKServiceVersion.VersionFKInterface2b_1: SubmitClaim_V4(ref frm); break;
-                    case FKServiceVersion.VersionFKInterface2b_2: SubmitClaim_V5(ref frm); break;
-                    case FKServiceVersion.VersionFKInterface2b_3: SubmitClaim_V6(ref frm); break;
-                    case FKServiceVersion.VersionFKInterface2b_5: SubmitClaim_V7(ref frm); break;
-                    case FKServiceVersion.VersionFKInterface2b_8: SubmitClaim_V8(ref frm); break;
-                }
-            }
-            catch (Exception ex)
-            {
-                frm.Close();
-                HandleError(ex);
-            }
         }
 
         // from frmTVR2008.Written.cs: written; ValidateRequest_Vn wait (SaveClaim_V8 builds)

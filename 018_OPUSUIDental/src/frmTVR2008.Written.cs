@@ -188,5 +188,28 @@ namespace OPUS.UI.Dental
                 case FKServiceVersion.VersionFKInterface2b_5: SaveValidatedClaimRequest_V7(createClaimRecord, showSaveMsg); break;
             }
         }
+
+        private void btnSubmitClaim_Click(object sender, EventArgs e)
+        {
+            frmSynchronousStatusInfo frm = new frmSynchronousStatusInfo(1);
+            try
+            {
+                switch (_opusGlb.App.FKServiceVersion)
+                {
+                    case FKServiceVersion.VersionFKInterface2ab_1: SubmitClaim_V2(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2ab_2: SubmitClaim_V3(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_1: SubmitClaim_V4(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_2: SubmitClaim_V5(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_3: SubmitClaim_V6(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_5: SubmitClaim_V7(ref frm); break;
+                    case FKServiceVersion.VersionFKInterface2b_8: SubmitClaim_V8(ref frm); break;
+                }
+            }
+            catch (Exception ex)
+            {
+                frm.Close();
+                HandleError(ex);
+            }
+        }
     }
 }

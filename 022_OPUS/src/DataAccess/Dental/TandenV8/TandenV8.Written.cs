@@ -1550,7 +1550,8 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     }
 
     // The responsible-treatment and dentist-role members that TandenFacade.6 (TandenSubmitAndSaveClaimRequest_V8) sets and
-    // 018's UISeTVR2008.SetV8Parameters/009's DentalWebService pass, written from those callers (their member names).
+    // 018's UISeTVR2008.SetV8Parameters/009's DentalWebService pass, written from those callers; the enums carry the member
+    // names of the built copy (DentalClaimUI.5.Tanden: the stored TreatmentPerformed 1-3 and ProviderRole 1-4 in order).
     public partial class SubmitClaimRequest6Type {
         private TreatmentPerformedType treatmentperformedField;
         
@@ -1581,23 +1582,23 @@ namespace OPUS.DataAccess.Dental.TandenV8 {
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public enum TreatmentPerformedType {
         
-        Dentist,
+        Kontroll,
         
-        DentalHygienist,
+        Akut_behandling,
         
-        DentalTechnician,
+        Ej_undersökning_behandling_provtagning,
     }
 
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://fk.se/SHS/xsd/tanden")]
     public enum DentistRoleType {
         
-        ChiefDentist_County,
+        Behörig_tandläkare,
         
-        ChiefDentist_Region,
+        Specialisttandläkare,
         
-        Specialist_Dentist,
+        Legitimerad_tandhygienist,
         
-        Substitute,
+        Student,
     }
 }
