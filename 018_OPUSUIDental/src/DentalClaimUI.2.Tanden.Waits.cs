@@ -172,31 +172,6 @@ namespace OPUS.UI.Dental
         }
 
         /// <summary>
-        /// Anropar metoden för att göra förhandsbesked enligt TVRgränssnitt V4
-        /// </summary>
-        public Guid TandenPreAssessmentClaimRequest_V4(string organizationNumber, ref DataSet dsToValidate)
-        {
-            if (SystemGlobal.Instance().CheckIfCustomerIsSelected(Data.Main.ActorType.Patient))
-            {
-                PatientHandler patientHnd = (PatientHandler)SystemGlobal.Instance().ActiveCustomerHandler;
-                int patientID = 0;
-                if (dsToValidate.Tables["SeClaimMessage"].Rows.Count == 1)
-                {
-                    patientID = (int)dsToValidate.Tables["SeClaimMessage"].Rows[0]["PatientActor_ID"];
-                }
-                // A pre-assessment is sent only for the active customer. A claim for any other
-                // patient returns Guid.Empty without calling the service.
-                if (patientID != patientHnd.Data.ActorID)
-                {
-                    return Guid.Empty;
-                }
-                return SystemGlobal.Instance().DentalWebService.TandenPreAssessmentClaimRequest_V4(SystemGlobal.Instance().ActiveBusiness.ActorID, organizationNumber, ref dsToValidate, patientHnd.Data.CountryCode, patientHnd.Data.DisplayedPersonalNo, patientHnd.Data.EUCertificateNo, patientHnd.Data.PassportNo);
-            }
-            // Guid.Empty also signals that no patient was selected.
-            return Guid.Empty;
-        }
-
-        /// <summary>
         /// Kallar på metoden för att validera en begäran gentemot Tandvårdsförsäkringen V5
         /// </summary>
         public OPUS.DataAccess.Dental.TandenV5.ValidateClaimResponse4Type TandenValidateClaimRequest_V5(string organizationNumber, ref DataSet dsToValidate, FKClaimMode claimMode)

@@ -48,30 +48,5 @@ namespace OPUS.Server.Facade
 
             return tFacade.TandenCheckPatients_V5(strUserSSN, businessID, orgNo, ds, tableName, columnNamePatientActorID, columnNameCountry, columnNameDisplayedPersonalNo, columnNameEuCertificate, columnNamePassportNo);
         }
-
-			/// <summary>
-			/// The connection and transaction belong to the caller and are passed by ref, so the
-			/// facade may replace either one. After the call the caller must use the returned
-			/// instances to commit or roll back.
-			/// </summary>
-			public DataSet TandenReverseAndSaveClaimRequest_V4(string strUserSSN, int businessID, string organizationNumber, DataSet dsToReverse, ref SqlConnection sqlCon, ref SqlTransaction trans)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-
-                return tFacade.TandenReverseAndSaveClaimRequest_V4(strUserSSN, businessID, organizationNumber, dsToReverse, ref  sqlCon, ref trans);
-            }
-
-            /// <summary>
-            /// The row and the dataset are handed to the facade, which may change them. Nothing is
-            /// returned.
-            /// </summary>
-            public void TandenStatisticalVisitRequest_V4(string strUserSSN, int businessID, string organizationNo, string clinicID, string country, 
-                                string displayedPersonalNo, string euCertificate, string passportNo, DataRowView row, DataSet dataset)
-            {
-                TandenFacade tFacade = new TandenFacade();
-                tFacade.LoginInfo = this.LoginInfo;
-                tFacade.TandenStatisticalVisitRequest_V4(strUserSSN, businessID, organizationNo, clinicID, country, displayedPersonalNo, euCertificate, passportNo, row, dataset);
-            }
     }
 }

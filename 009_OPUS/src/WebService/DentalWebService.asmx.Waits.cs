@@ -17,28 +17,5 @@ namespace OPUS.WebService
 {
     public partial class DentalWebService : BaseServer
     {
-
-        [System.Web.Services.WebMethod]
-        public Guid TandenPreAssessmentClaimRequest_V4(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo)
-        {
-            OServer.Dental service = new OServer.Dental();
-            service.LoginInfo = this.LoginInfo;
-
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-
-            return service.TandenPreAssessmentClaimRequest_V4(personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo);
-            
-        }
-
-        [System.Web.Services.WebMethod]
-        public int TandenPreAssessmentSTBRequest_V4(int businessID, string organizationNumber, ref DataSet dsToValidate, string country, string displayedPersonalNo, string euCertificate, string passportNo, string cause)
-        {
-            OServer.Dental service = new OServer.Dental();
-            service.LoginInfo = this.LoginInfo;
-
-            string personalIdentityNumber = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
-
-            return service.TandenPreAssessmentSTBRequest_V4(personalIdentityNumber, businessID, organizationNumber, ref dsToValidate, country, displayedPersonalNo, euCertificate, passportNo, cause);
-        }
     }
 }

@@ -647,5 +647,21 @@ namespace OPUS.WebService
             String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
             return d.TandenTestConnectivity_V5(employeeLicenseIDString, businessID, organizationNo);
         }
+
+        /// <summary>
+        /// The connection and transaction are passed by ref. Whatever the facade assigns to them is
+        /// visible to the caller, which lets the reversal join the caller's transaction.
+        /// </summary>
+        [WebMethodAttribute()]
+        public DataSet TandenReverseAndSaveClaimRequest_V4(int businessID, string organizationNumber, DataSet dsToReverse, ref SqlConnection sqlCon, ref SqlTransaction trans)
+        {
+            Server.Facade.Dental d = new Server.Facade.Dental();
+            d.LoginInfo = this.LoginInfo;
+            // The active user's personal identity number is read from the OpusGlobal singleton,
+            // not supplied by the caller. It goes to the facade as the first argument, so the
+            // value depends on whoever is the active user when the call runs.
+            String employeeLicenseIDString = OpusGlobal.Instance().ActiveUser.PersonalIdentityNumber;
+            return d.TandenReverseAndSaveClaimRequest_V4(employeeLicenseIDString, businessID, organizationNumber, dsToReverse, ref sqlCon, ref trans);
+        }
     }
 }
